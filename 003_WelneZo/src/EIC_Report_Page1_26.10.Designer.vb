@@ -1,0 +1,76 @@
+Imports DevExpress.XtraReports.UI
+
+Partial Class EIC_Report_Page1_26
+    Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Friend WithEvents XrLabel215 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrPanel11 As DevExpress.XtraReports.UI.XRPanel
+    Friend WithEvents XrLabel216 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel222 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel242 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel243 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel240 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel241 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel238 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel239 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel237 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel235 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel236 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel233 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel234 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel231 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel232 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel227 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel228 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel229 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel230 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel225 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel226 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel223 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel224 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLine7 As DevExpress.XtraReports.UI.XRLine
+    Friend WithEvents XrLabel268 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel269 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel267 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel261 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel262 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel263 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel264 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel265 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel254 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel253 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel251 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel252 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel250 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel249 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel248 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel266 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel281 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel280 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel278 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel279 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel276 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel277 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel274 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel275 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel272 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel273 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel270 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel271 As DevExpress.XtraReports.UI.XRLabel
+    Friend WithEvents XrPanel12 As XRPanel
+    Friend WithEvents XrLabel283 As XRLabel
+    Friend WithEvents XrLabel282 As XRLabel
+    Friend WithEvents XrLabel284 As XRLabel
+    Friend WithEvents XrLabel285 As XRLabel
+    Friend WithEvents XrPictureBoxGB As XRPictureBox
+    Friend WithEvents XrLabel81 As XRLabel
+    Friend WithEvents XrLabel82 As XRLabel
+    Friend WithEvents XrLine9 As XRLine
+    Friend WithEvents XrLabel83 As XRLabel
+    Friend WithEvents XrLabel84 As XRLabel
+    Friend WithEvents XrLabel85 As XRLabel
+    Friend WithEvents XrLabel86 As XRLabel
+    Public WithEvents Detail1 As DetailBand
+    Friend WithEvents XrLabel87 As XRLabel
+    Friend WithEvents XrLabel90 As XRLabel
+End Class

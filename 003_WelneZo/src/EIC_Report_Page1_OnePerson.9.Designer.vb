@@ -1,0 +1,77 @@
+Imports DevExpress
+
+Partial Public Class EIC_Report_Page1_OnePerson
+    Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Friend WithEvents XrLabel263 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel264 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel265 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel254 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel253 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel251 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel252 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel250 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel249 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel248 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel266 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel281 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel280 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel278 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel279 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel276 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel277 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel274 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel275 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel272 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel273 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel270 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel271 As XtraReports.UI.XRLabel
+    Friend WithEvents XrPanel12 As XtraReports.UI.XRPanel
+    Friend WithEvents XrLabel283 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel282 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel284 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel285 As XtraReports.UI.XRLabel
+    Friend WithEvents XrPictureBoxGB As XtraReports.UI.XRPictureBox
+    Friend WithEvents XrLine9 As XtraReports.UI.XRLine
+    Friend WithEvents XrLabel23 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel22 As XtraReports.UI.XRLabel
+    Friend WithEvents XrPanel9 As XtraReports.UI.XRPanel
+    Friend WithEvents XrLabel221 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel220 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel219 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel218 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel217 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel216 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel198 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel199 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel196 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel197 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel194 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel195 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel192 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel193 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel191 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLine4 As XtraReports.UI.XRLine
+    Friend WithEvents XrLabel189 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel190 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel187 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel188 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel185 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel186 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel183 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel184 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel181 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel182 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel180 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel177 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel179 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel176 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel174 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel175 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLine3 As XtraReports.UI.XRLine
+    Friend WithEvents XrLine2 As XtraReports.UI.XRLine
+    Friend WithEvents XrLabel172 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel173 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel170 As XtraReports.UI.XRLabel
+    Friend WithEvents XrLabel171 As XtraReports.UI.XRLabel
+End Class

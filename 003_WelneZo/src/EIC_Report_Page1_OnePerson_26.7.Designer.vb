@@ -1,0 +1,435 @@
+Partial Class EIC_Report_Page1_OnePerson_26
+    Inherits DevExpress.XtraReports.UI.XtraReport
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponentPart7()
+        Dim ObjectConstructorInfo4 As DevExpress.DataAccess.ObjectBinding.ObjectConstructorInfo = New DevExpress.DataAccess.ObjectBinding.ObjectConstructorInfo()
+        Me.XrLabel251.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel252.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel252.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel252.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Bonding_EarthingConductorMaterial]")})
+        Me.XrLabel252.Font = New DevExpress.Drawing.DXFont("Arial", 8.25!, DevExpress.Drawing.DXFontStyle.Regular, DevExpress.Drawing.DXGraphicsUnit.Point, New DevExpress.Drawing.DXFontAdditionalProperty() {New DevExpress.Drawing.DXFontAdditionalProperty("GdiCharSet", CType(161, Byte))})
+        Me.XrLabel252.LocationFloat = New DevExpress.Utils.PointFloat(103.9997!, 270.4163!)
+        Me.XrLabel252.Name = "XrLabel252"
+        Me.XrLabel252.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel252.SizeF = New System.Drawing.SizeF(87.99998!, 15.91664!)
+        Me.XrLabel252.StylePriority.UseBackColor = False
+        Me.XrLabel252.StylePriority.UseBorders = False
+        Me.XrLabel252.StylePriority.UseFont = False
+        Me.XrLabel252.StylePriority.UseTextAlignment = False
+        Me.XrLabel252.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel250.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel250.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!, DevExpress.Drawing.DXFontStyle.Bold)
+        Me.XrLabel250.LocationFloat = New DevExpress.Utils.PointFloat(1.999887!, 250.2498!)
+        Me.XrLabel250.Name = "XrLabel250"
+        Me.XrLabel250.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel250.SizeF = New System.Drawing.SizeF(109.9998!, 16.16643!)
+        Me.XrLabel250.StylePriority.UseBorders = False
+        Me.XrLabel250.StylePriority.UseFont = False
+        Me.XrLabel250.StylePriority.UseTextAlignment = False
+        Me.XrLabel250.Text = "Earthing conductor"
+        Me.XrLabel250.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel249.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel249.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!, DevExpress.Drawing.DXFontStyle.Bold)
+        Me.XrLabel249.LocationFloat = New DevExpress.Utils.PointFloat(415.9997!, 238.1663!)
+        Me.XrLabel249.Name = "XrLabel249"
+        Me.XrLabel249.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel249.SizeF = New System.Drawing.SizeF(330.0002!, 12.08347!)
+        Me.XrLabel249.StylePriority.UseBorders = False
+        Me.XrLabel249.StylePriority.UseFont = False
+        Me.XrLabel249.StylePriority.UseTextAlignment = False
+        Me.XrLabel249.Text = "Bonding of extraneous-conductive parts "
+        Me.XrLabel249.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel248.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel248.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!, DevExpress.Drawing.DXFontStyle.Bold)
+        Me.XrLabel248.LocationFloat = New DevExpress.Utils.PointFloat(1.999617!, 238.1664!)
+        Me.XrLabel248.Name = "XrLabel248"
+        Me.XrLabel248.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel248.SizeF = New System.Drawing.SizeF(281.9998!, 12.0834!)
+        Me.XrLabel248.StylePriority.UseBorders = False
+        Me.XrLabel248.StylePriority.UseFont = False
+        Me.XrLabel248.StylePriority.UseTextAlignment = False
+        Me.XrLabel248.Text = "Earthing and Protective Bonding Conductors "
+        Me.XrLabel248.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel236.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel236.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel236.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Particulars_SupplyCondtuctorsCSA]")})
+        Me.XrLabel236.Font = New DevExpress.Drawing.DXFont("Arial", 8.25!, DevExpress.Drawing.DXFontStyle.Regular, DevExpress.Drawing.DXGraphicsUnit.Point, New DevExpress.Drawing.DXFontAdditionalProperty() {New DevExpress.Drawing.DXFontAdditionalProperty("GdiCharSet", CType(161, Byte))})
+        Me.XrLabel236.LocationFloat = New DevExpress.Utils.PointFloat(437.9997!, 196.0002!)
+        Me.XrLabel236.Name = "XrLabel236"
+        Me.XrLabel236.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel236.SizeF = New System.Drawing.SizeF(110.0!, 15.91664!)
+        Me.XrLabel236.StylePriority.UseBackColor = False
+        Me.XrLabel236.StylePriority.UseBorders = False
+        Me.XrLabel236.StylePriority.UseFont = False
+        Me.XrLabel236.StylePriority.UseTextAlignment = False
+        Me.XrLabel236.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel234.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel234.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel234.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Particulars_SupplyCondtuctorsMaterial]")})
+        Me.XrLabel234.Font = New DevExpress.Drawing.DXFont("Arial", 8.25!, DevExpress.Drawing.DXFontStyle.Regular, DevExpress.Drawing.DXGraphicsUnit.Point, New DevExpress.Drawing.DXFontAdditionalProperty() {New DevExpress.Drawing.DXFontAdditionalProperty("GdiCharSet", CType(161, Byte))})
+        Me.XrLabel234.LocationFloat = New DevExpress.Utils.PointFloat(437.9997!, 162.0002!)
+        Me.XrLabel234.Name = "XrLabel234"
+        Me.XrLabel234.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel234.SizeF = New System.Drawing.SizeF(110.0!, 15.91661!)
+        Me.XrLabel234.StylePriority.UseBackColor = False
+        Me.XrLabel234.StylePriority.UseBorders = False
+        Me.XrLabel234.StylePriority.UseFont = False
+        Me.XrLabel234.StylePriority.UseTextAlignment = False
+        Me.XrLabel234.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLine7.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLine7.ForeColor = System.Drawing.Color.DarkGray
+        Me.XrLine7.LocationFloat = New DevExpress.Utils.PointFloat(1.999616!, 234.1663!)
+        Me.XrLine7.Name = "XrLine7"
+        Me.XrLine7.SizeF = New System.Drawing.SizeF(744.0001!, 4.000015!)
+        Me.XrLine7.StylePriority.UseBorders = False
+        Me.XrLine7.StylePriority.UseForeColor = False
+        Me.XrLabel235.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel235.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel235.LocationFloat = New DevExpress.Utils.PointFloat(382.0!, 177.9173!)
+        Me.XrLabel235.Multiline = True
+        Me.XrLabel235.Name = "XrLabel235"
+        Me.XrLabel235.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel235.SizeF = New System.Drawing.SizeF(97.99994!, 34.08383!)
+        Me.XrLabel235.StylePriority.UseBorders = False
+        Me.XrLabel235.StylePriority.UseFont = False
+        Me.XrLabel235.StylePriority.UseTextAlignment = False
+        Me.XrLabel235.Text = "Supply conductors csa (mm²):" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        Me.XrLabel235.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel233.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel233.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel233.LocationFloat = New DevExpress.Utils.PointFloat(381.9997!, 144.0834!)
+        Me.XrLabel233.Multiline = True
+        Me.XrLabel233.Name = "XrLabel233"
+        Me.XrLabel233.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel233.SizeF = New System.Drawing.SizeF(98.00009!, 31.99992!)
+        Me.XrLabel233.StylePriority.UseBorders = False
+        Me.XrLabel233.StylePriority.UseFont = False
+        Me.XrLabel233.StylePriority.UseTextAlignment = False
+        Me.XrLabel233.Text = "Supply conductors material:" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        Me.XrLabel233.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel213.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel213.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel213.LocationFloat = New DevExpress.Utils.PointFloat(255.9997!, 112.0005!)
+        Me.XrLabel213.Multiline = True
+        Me.XrLabel213.Name = "XrLabel213"
+        Me.XrLabel213.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel213.SizeF = New System.Drawing.SizeF(231.3048!, 15.91667!)
+        Me.XrLabel213.StylePriority.UseBorders = False
+        Me.XrLabel213.StylePriority.UseFont = False
+        Me.XrLabel213.StylePriority.UseTextAlignment = False
+        Me.XrLabel213.Text = " Protective measure(s) against electric shock:" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        Me.XrLabel213.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel214.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel214.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel214.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Particulars_ProtectiveMeasuresAgainstElectricShock]")})
+        Me.XrLabel214.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel214.LocationFloat = New DevExpress.Utils.PointFloat(489.3046!, 112.0004!)
+        Me.XrLabel214.Name = "XrLabel214"
+        Me.XrLabel214.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel214.SizeF = New System.Drawing.SizeF(252.6983!, 16.00021!)
+        Me.XrLabel214.StylePriority.UseBackColor = False
+        Me.XrLabel214.StylePriority.UseBorders = False
+        Me.XrLabel214.StylePriority.UseFont = False
+        Me.XrLabel214.StylePriority.UseTextAlignment = False
+        Me.XrLabel214.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel214.TextFormatString = "{0}"
+        Me.XrLabel211.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel211.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel211.LocationFloat = New DevExpress.Utils.PointFloat(3.304532!, 112.0004!)
+        Me.XrLabel211.Name = "XrLabel211"
+        Me.XrLabel211.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel211.SizeF = New System.Drawing.SizeF(138.0002!, 15.91666!)
+        Me.XrLabel211.StylePriority.UseBorders = False
+        Me.XrLabel211.StylePriority.UseFont = False
+        Me.XrLabel211.StylePriority.UseTextAlignment = False
+        Me.XrLabel211.Text = "Maximum Demand (Load):"
+        Me.XrLabel211.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel212.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel212.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel212.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Particulars_MaxDemandLoad_Result]")})
+        Me.XrLabel212.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel212.LocationFloat = New DevExpress.Utils.PointFloat(141.3047!, 111.9168!)
+        Me.XrLabel212.Name = "XrLabel212"
+        Me.XrLabel212.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel212.SizeF = New System.Drawing.SizeF(87.99983!, 16.00017!)
+        Me.XrLabel212.StylePriority.UseBackColor = False
+        Me.XrLabel212.StylePriority.UseBorders = False
+        Me.XrLabel212.StylePriority.UseFont = False
+        Me.XrLabel212.StylePriority.UseTextAlignment = False
+        Me.XrLabel212.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel212.TextFormatString = "{0}"
+        Me.XrLine6.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLine6.ForeColor = System.Drawing.Color.DarkGray
+        Me.XrLine6.LocationFloat = New DevExpress.Utils.PointFloat(1.999703!, 128.0007!)
+        Me.XrLine6.Name = "XrLine6"
+        Me.XrLine6.SizeF = New System.Drawing.SizeF(744.0001!, 4.000015!)
+        Me.XrLine6.StylePriority.UseBorders = False
+        Me.XrLine6.StylePriority.UseForeColor = False
+        Me.XrLabel209.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel209.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel209.LocationFloat = New DevExpress.Utils.PointFloat(391.9997!, 46.0002!)
+        Me.XrLabel209.Multiline = True
+        Me.XrLabel209.Name = "XrLabel209"
+        Me.XrLabel209.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel209.SizeF = New System.Drawing.SizeF(76.00003!, 17.91679!)
+        Me.XrLabel209.StylePriority.UseBorders = False
+        Me.XrLabel209.StylePriority.UseFont = False
+        Me.XrLabel209.StylePriority.UseTextAlignment = False
+        Me.XrLabel209.Text = "Location:"
+        Me.XrLabel209.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel210.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel210.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel210.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_EarthElectrodeLocation]")})
+        Me.XrLabel210.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel210.LocationFloat = New DevExpress.Utils.PointFloat(467.9998!, 46.0002!)
+        Me.XrLabel210.Name = "XrLabel210"
+        Me.XrLabel210.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel210.SizeF = New System.Drawing.SizeF(274.6982!, 30.0002!)
+        Me.XrLabel210.StylePriority.UseBackColor = False
+        Me.XrLabel210.StylePriority.UseBorders = False
+        Me.XrLabel210.StylePriority.UseFont = False
+        Me.XrLabel210.StylePriority.UseTextAlignment = False
+        Me.XrLabel210.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel208.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel208.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel208.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_EarthElectrodeMeathodOfMeasurement]")})
+        Me.XrLabel208.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel208.LocationFloat = New DevExpress.Utils.PointFloat(467.9997!, 86.08386!)
+        Me.XrLabel208.Name = "XrLabel208"
+        Me.XrLabel208.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel208.SizeF = New System.Drawing.SizeF(274.6983!, 15.91671!)
+        Me.XrLabel208.StylePriority.UseBackColor = False
+        Me.XrLabel208.StylePriority.UseBorders = False
+        Me.XrLabel208.StylePriority.UseFont = False
+        Me.XrLabel208.StylePriority.UseTextAlignment = False
+        Me.XrLabel208.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel207.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel207.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel207.LocationFloat = New DevExpress.Utils.PointFloat(389.9998!, 76.00031!)
+        Me.XrLabel207.Multiline = True
+        Me.XrLabel207.Name = "XrLabel207"
+        Me.XrLabel207.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel207.SizeF = New System.Drawing.SizeF(77.99991!, 26.00021!)
+        Me.XrLabel207.StylePriority.UseBorders = False
+        Me.XrLabel207.StylePriority.UseFont = False
+        Me.XrLabel207.StylePriority.UseTextAlignment = False
+        Me.XrLabel207.Text = "Method of measurement:" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        Me.XrLabel207.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel205.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel205.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel205.LocationFloat = New DevExpress.Utils.PointFloat(155.9997!, 74.00027!)
+        Me.XrLabel205.Multiline = True
+        Me.XrLabel205.Name = "XrLabel205"
+        Me.XrLabel205.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel205.SizeF = New System.Drawing.SizeF(91.99995!, 28.00007!)
+        Me.XrLabel205.StylePriority.UseBorders = False
+        Me.XrLabel205.StylePriority.UseFont = False
+        Me.XrLabel205.StylePriority.UseTextAlignment = False
+        Me.XrLabel205.Text = "Resistance" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "to Earth (Ω):"
+        Me.XrLabel205.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel206.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel206.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel206.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_EarthElectrodeResistance]")})
+        Me.XrLabel206.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel206.LocationFloat = New DevExpress.Utils.PointFloat(247.9996!, 86.08363!)
+        Me.XrLabel206.Name = "XrLabel206"
+        Me.XrLabel206.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel206.SizeF = New System.Drawing.SizeF(134.0001!, 15.91662!)
+        Me.XrLabel206.StylePriority.UseBackColor = False
+        Me.XrLabel206.StylePriority.UseBorders = False
+        Me.XrLabel206.StylePriority.UseFont = False
+        Me.XrLabel206.StylePriority.UseTextAlignment = False
+        Me.XrLabel206.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel203.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel203.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel203.LocationFloat = New DevExpress.Utils.PointFloat(155.9997!, 46.00034!)
+        Me.XrLabel203.Multiline = True
+        Me.XrLabel203.Name = "XrLabel203"
+        Me.XrLabel203.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel203.SizeF = New System.Drawing.SizeF(91.99998!, 27.99993!)
+        Me.XrLabel203.StylePriority.UseBorders = False
+        Me.XrLabel203.StylePriority.UseFont = False
+        Me.XrLabel203.StylePriority.UseTextAlignment = False
+        Me.XrLabel203.Text = "Type (e.g rod(s)," & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "tape etc):"
+        Me.XrLabel203.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel204.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel204.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel204.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_EarthElectrodeType]")})
+        Me.XrLabel204.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel204.LocationFloat = New DevExpress.Utils.PointFloat(247.9996!, 58.0837!)
+        Me.XrLabel204.Name = "XrLabel204"
+        Me.XrLabel204.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel204.SizeF = New System.Drawing.SizeF(134.0001!, 15.91666!)
+        Me.XrLabel204.StylePriority.UseBackColor = False
+        Me.XrLabel204.StylePriority.UseBorders = False
+        Me.XrLabel204.StylePriority.UseFont = False
+        Me.XrLabel204.StylePriority.UseTextAlignment = False
+        Me.XrLabel204.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel202.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel202.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!, DevExpress.Drawing.DXFontStyle.Bold)
+        Me.XrLabel202.LocationFloat = New DevExpress.Utils.PointFloat(151.9997!, 26.00004!)
+        Me.XrLabel202.Multiline = True
+        Me.XrLabel202.Name = "XrLabel202"
+        Me.XrLabel202.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel202.SizeF = New System.Drawing.SizeF(589.9999!, 18.00001!)
+        Me.XrLabel202.StylePriority.UseBorders = False
+        Me.XrLabel202.StylePriority.UseFont = False
+        Me.XrLabel202.StylePriority.UseTextAlignment = False
+        Me.XrLabel202.Text = "Details of Installation Earth Electrode (where applicable)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        Me.XrLabel202.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLine5.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLine5.ForeColor = System.Drawing.Color.DarkGray
+        Me.XrLine5.LocationFloat = New DevExpress.Utils.PointFloat(1.999626!, 104.0004!)
+        Me.XrLine5.Name = "XrLine5"
+        Me.XrLine5.SizeF = New System.Drawing.SizeF(744.0001!, 4.000015!)
+        Me.XrLine5.StylePriority.UseBorders = False
+        Me.XrLine5.StylePriority.UseForeColor = False
+        Me.XrLabel200.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel200.Borders = DevExpress.XtraPrinting.BorderSide.All
+        Me.XrLabel200.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Particulars_MeansOfEarthing_EarthingElectrode_Result]")})
+        Me.XrLabel200.Font = New DevExpress.Drawing.DXFont("DejaVu Sans", 8.25!, DevExpress.Drawing.DXFontStyle.Regular, DevExpress.Drawing.DXGraphicsUnit.Point, New DevExpress.Drawing.DXFontAdditionalProperty() {New DevExpress.Drawing.DXFontAdditionalProperty("GdiCharSet", CType(161, Byte))})
+        Me.XrLabel200.LocationFloat = New DevExpress.Utils.PointFloat(93.99959!, 86.0838!)
+        Me.XrLabel200.Name = "XrLabel200"
+        Me.XrLabel200.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel200.SizeF = New System.Drawing.SizeF(39.99997!, 15.91669!)
+        Me.XrLabel200.StylePriority.UseBackColor = False
+        Me.XrLabel200.StylePriority.UseBorders = False
+        Me.XrLabel200.StylePriority.UseFont = False
+        Me.XrLabel200.StylePriority.UseTextAlignment = False
+        Me.XrLabel200.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel201.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel201.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel201.LocationFloat = New DevExpress.Utils.PointFloat(1.99963!, 74.00044!)
+        Me.XrLabel201.Multiline = True
+        Me.XrLabel201.Name = "XrLabel201"
+        Me.XrLabel201.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel201.SizeF = New System.Drawing.SizeF(91.99995!, 28.00007!)
+        Me.XrLabel201.StylePriority.UseBorders = False
+        Me.XrLabel201.StylePriority.UseFont = False
+        Me.XrLabel201.StylePriority.UseTextAlignment = False
+        Me.XrLabel201.Text = "Installation" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "earth electrode:"
+        Me.XrLabel201.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLine8.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLine8.ForeColor = System.Drawing.Color.DarkGray
+        Me.XrLine8.LineDirection = DevExpress.XtraReports.UI.LineDirection.BackSlant
+        Me.XrLine8.LocationFloat = New DevExpress.Utils.PointFloat(137.9997!, 22.99983!)
+        Me.XrLine8.Name = "XrLine8"
+        Me.XrLine8.SizeF = New System.Drawing.SizeF(7.999985!, 79.00034!)
+        Me.XrLine8.StylePriority.UseBorders = False
+        Me.XrLine8.StylePriority.UseForeColor = False
+        Me.XrLabel256.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel256.Borders = DevExpress.XtraPrinting.BorderSide.All
+        Me.XrLabel256.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Particulars_MeansOfEarthing_Distributor_Result]")})
+        Me.XrLabel256.Font = New DevExpress.Drawing.DXFont("DejaVu Sans", 8.25!, DevExpress.Drawing.DXFontStyle.Regular, DevExpress.Drawing.DXGraphicsUnit.Point, New DevExpress.Drawing.DXFontAdditionalProperty() {New DevExpress.Drawing.DXFontAdditionalProperty("GdiCharSet", CType(161, Byte))})
+        Me.XrLabel256.LocationFloat = New DevExpress.Utils.PointFloat(93.99971!, 58.08367!)
+        Me.XrLabel256.Name = "XrLabel256"
+        Me.XrLabel256.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel256.SizeF = New System.Drawing.SizeF(39.99997!, 15.91669!)
+        Me.XrLabel256.StylePriority.UseBackColor = False
+        Me.XrLabel256.StylePriority.UseBorders = False
+        Me.XrLabel256.StylePriority.UseFont = False
+        Me.XrLabel256.StylePriority.UseTextAlignment = False
+        Me.XrLabel256.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel257.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel257.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel257.LocationFloat = New DevExpress.Utils.PointFloat(1.999754!, 46.00032!)
+        Me.XrLabel257.Multiline = True
+        Me.XrLabel257.Name = "XrLabel257"
+        Me.XrLabel257.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel257.SizeF = New System.Drawing.SizeF(91.99995!, 28.00006!)
+        Me.XrLabel257.StylePriority.UseBorders = False
+        Me.XrLabel257.StylePriority.UseFont = False
+        Me.XrLabel257.StylePriority.UseTextAlignment = False
+        Me.XrLabel257.Text = "Distributor's" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "facility: "
+        Me.XrLabel257.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.XrLabel258.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel258.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!, DevExpress.Drawing.DXFontStyle.Bold)
+        Me.XrLabel258.LocationFloat = New DevExpress.Utils.PointFloat(1.999749!, 26.00005!)
+        Me.XrLabel258.Name = "XrLabel258"
+        Me.XrLabel258.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel258.SizeF = New System.Drawing.SizeF(101.9999!, 17.99998!)
+        Me.XrLabel258.StylePriority.UseBorders = False
+        Me.XrLabel258.StylePriority.UseFont = False
+        Me.XrLabel258.StylePriority.UseTextAlignment = False
+        Me.XrLabel258.Text = "Means of Earthing "
+        Me.XrLabel258.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel259.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel259.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel259.Font = New DevExpress.Drawing.DXFont("Arial", 10.0!, DevExpress.Drawing.DXFontStyle.Bold)
+        Me.XrLabel259.ForeColor = System.Drawing.Color.White
+        Me.XrLabel259.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 0.0!)
+        Me.XrLabel259.Multiline = True
+        Me.XrLabel259.Name = "XrLabel259"
+        Me.XrLabel259.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel259.SizeF = New System.Drawing.SizeF(747.9995!, 22.99989!)
+        Me.XrLabel259.StylePriority.UseBackColor = False
+        Me.XrLabel259.StylePriority.UseBorders = False
+        Me.XrLabel259.StylePriority.UseFont = False
+        Me.XrLabel259.StylePriority.UseForeColor = False
+        Me.XrLabel259.StylePriority.UseTextAlignment = False
+        Me.XrLabel259.Text = "PARTICULARS OF INSTALLATION REFERRED TO IN THE CERTIFICATE" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        Me.XrLabel259.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
+        Me.XrLabel266.Borders = DevExpress.XtraPrinting.BorderSide.None
+        Me.XrLabel266.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
+        Me.XrLabel266.LocationFloat = New DevExpress.Utils.PointFloat(301.9997!, 256.0002!)
+        Me.XrLabel266.Multiline = True
+        Me.XrLabel266.Name = "XrLabel266"
+        Me.XrLabel266.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
+        Me.XrLabel266.SizeF = New System.Drawing.SizeF(114.0!, 28.00003!)
+        Me.XrLabel266.StylePriority.UseBorders = False
+        Me.XrLabel266.StylePriority.UseFont = False
+        Me.XrLabel266.StylePriority.UseTextAlignment = False
+        Me.XrLabel266.Text = "Connection/continuity verified:" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        Me.XrLabel266.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        '
+        'DetailReport1
+        '
+        Me.DetailReport1.Bands.AddRange(New DevExpress.XtraReports.UI.Band() {Me.Detail2, Me.GroupHeader1})
+        Me.DetailReport1.Expanded = False
+        Me.DetailReport1.Level = 1
+        Me.DetailReport1.Name = "DetailReport1"
+        Me.DetailReport1.PageBreak = DevExpress.XtraReports.UI.PageBreak.BeforeBand
+        '
+        'Detail2
+        '
+        Me.Detail2.BackColor = System.Drawing.Color.Transparent
+        Me.Detail2.HeightF = 0.0!
+        Me.Detail2.Name = "Detail2"
+        Me.Detail2.StylePriority.UseBackColor = False
+        '
+        'GroupHeader1
+        '
+        Me.GroupHeader1.HeightF = 0.0!
+        Me.GroupHeader1.Name = "GroupHeader1"
+        Me.GroupHeader1.StylePriority.UseBackColor = False
+        '
+        'ObjectDataSource1
+        '
+        Me.ObjectDataSource1.Constructor = ObjectConstructorInfo4
+        Me.ObjectDataSource1.DataSource = GetType(ElectricalOMCommon.ElectricalInstallationCertificate)
+        Me.ObjectDataSource1.Name = "ObjectDataSource1"
+        '
+        'EIC_Report_Page1_OnePerson_26
+        '
+        Me.Bands.AddRange(New DevExpress.XtraReports.UI.Band() {Me.Detail, Me.TopMargin, Me.BottomMargin, Me.DetailReport, Me.DetailReport1})
+        Me.ComponentStorage.AddRange(New System.ComponentModel.IComponent() {Me.ObjectDataSource1})
+        Me.DataSource = Me.ObjectDataSource1
+        Me.Font = New DevExpress.Drawing.DXFont("Arial", 9.75!)
+        Me.Margins = New DevExpress.Drawing.DXMargins(38.0!, 41.0!, 30.0!, 37.34257!)
+        Me.PageHeightF = 1169.291!
+        Me.PageWidthF = 826.7717!
+        Me.PaperKind = DevExpress.Drawing.Printing.DXPaperKind.A4
+        Me.Parameters.AddRange(New DevExpress.XtraReports.Parameters.Parameter() {Me.Color})
+        Me.ScriptLanguage = DevExpress.XtraReports.ScriptLanguage.VisualBasic
+        Me.SnapGridSize = 2.0!
+        Me.SnappingMode = DevExpress.XtraReports.UI.SnappingMode.SnapToGridAndSnapLines
+        Me.StyleSheet.AddRange(New DevExpress.XtraReports.UI.XRControlStyle() {Me.Title, Me.FieldCaption, Me.PageInfo, Me.DataField})
+        Me.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
+        Me.Version = "25.1"
+        CType(Me.ObjectDataSource1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+
+    End Sub
+
+End Class

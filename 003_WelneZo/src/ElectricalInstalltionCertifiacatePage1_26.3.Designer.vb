@@ -1,0 +1,52 @@
+Partial Class ElectricalInstalltionCertifiacatePage1_26
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents LabelControl24 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl26 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents DesignerConstructorInspector_1_Date As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents LabelControl65 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl22 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl31 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl63 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents Inspector_2_Date As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents LabelControl64 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents GroupControlNextInspection As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents LabelControl7 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents TextEditNextInspectionYears As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents BehaviorManager1 As DevExpress.Utils.Behaviors.BehaviorManager
+    Friend WithEvents DesignConstructorInspector_2_Sign_Use As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents DesignConstructorInspector_1_Sign_Use As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents Design_2_Sign_Use As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents Design_1_Sign_Use As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents Constructor_1_Sign_Use As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents Inspector_2_Sign_Use As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents Inspector_1_Sign_Use As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents SimpleButtonEnginner1 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SimpleButtonEnginner2 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SimpleButtonConstruction_1 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SimpleButtonTester_1 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SimpleButtonTester_2 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SimpleButtonDesignConInspSup_1 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SimpleButton1 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SimpleButton2 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents DropDownButton1 As DevExpress.XtraEditors.DropDownButton
+    Friend WithEvents PopupMenu1 As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents BarButtonItem1 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem2 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents DropDownButton2 As DevExpress.XtraEditors.DropDownButton
+    Friend WithEvents BarButtonItem3 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem4 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem5 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem6 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem7 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem8 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem9 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PopupMenu2 As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents DateNextInspection As DevExpress.XtraEditors.DateEdit
+    Friend WithEvents CheckEditSetNextInspectionDate As DevExpress.XtraEditors.CheckEdit
+End Class

@@ -1,0 +1,5 @@
+Partial Class LimitationsDataSet
+    Partial Public Class LimitationDataTable
+    End Class
+
+End Class

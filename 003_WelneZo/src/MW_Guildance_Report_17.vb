@@ -1,0 +1,6 @@
+''' <summary>
+''' All layout is in the designer partial; guidance text loads from resources.
+''' </summary>
+Public Class MW_Guildance_Report_17
+
+End Class

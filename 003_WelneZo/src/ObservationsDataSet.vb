@@ -1,0 +1,6 @@
+Partial Class ObservationsDataSet
+    Partial Class ResultsDataTable
+
+    End Class
+
+End Class

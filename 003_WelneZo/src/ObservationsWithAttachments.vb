@@ -1,0 +1,2 @@
+Partial Class ObservationsWithAttachments
+End Class

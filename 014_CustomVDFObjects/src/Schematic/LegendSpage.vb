@@ -1,0 +1,40 @@
+Imports MiviTro.Generics
+Imports MiviTro.Geometry
+Imports MiviTro.Professional.vdCollections
+Imports MiviTro.Professional.vdFigures
+Imports MiviTro.Professional.vdObjects
+Imports MiviTro.Professional.vdPrimaries
+
+Namespace Schematic
+Public Class LegendSpage
+    Inherits vdShape
+
+    Private _insert As vdInsert
+
+    Public Sub New(ByVal doc As vdDocument, ByVal i As vdInsert)
+        SetUnRegisterDocument(doc)
+        setDocumentDefaults()
+        i.SetUnRegisterDocument(doc)
+        i.setDocumentDefaults()
+        _insert = i
+        ' Origin is the insert's top centre: a bounding box from (0,0) to (10,4) gives (5,4).
+        Origin = New gPoint(_insert.BoundingBox.MidPoint.x, _insert.BoundingBox.Max.y)
+    End Sub
+
+    Public Overrides Property Origin As gPoint
+        Get
+            Return MyBase.Origin
+        End Get
+        Set(ByVal value As gPoint)
+            MyBase.Origin = value
+        End Set
+    End Property
+
+    Public Overrides Sub FillShapeEntities(ByRef entities As vdEntities)
+        MyBase.FillShapeEntities(entities)
+
+        ' The stored insert goes after the base shape's entities on every fill.
+        entities.Add(_insert)
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,1009 @@
+namespace MiviTro.Professional.ActionUtilities
+{
+    using System;
+    using System.Collections.Generic;
+    using System.Globalization;
+    using System.Linq;
+    using System.Runtime.CompilerServices;
+    using System.Runtime.InteropServices;
+    using System.Windows.Forms;
+    using MiviTro.Actions;
+    using MiviTro.Geometry;
+    using MiviTro.Professional.CommandActions;
+    using MiviTro.Professional.Constants;
+    using MiviTro.Professional.Dialogs;
+    using MiviTro.Professional.Exceptions;
+    using MiviTro.Professional.vdCollections;
+    using MiviTro.Professional.vdFigures;
+    using MiviTro.Professional.vdObjects;
+    using MiviTro.Professional.vdPrimaries;
+    using MiviTro.Professional.Utilities;
+    using MiviTro.Serialize;
+
+    public sealed partial class vdCommandAction : MiviTro.Serialize.BaseObject, IvdCommandAction {
+
+        /// <summary>
+        /// Raises the error notification when a document is attached and always returns false, so a
+        /// failing step can end with "return RaiseErrorAndFail(name)".
+        /// </summary>
+        private bool RaiseErrorAndFail(string commandName)
+        {
+            if (this.Document != null)
+            {
+                this.Document.RaiseActionError(commandName);
+            }
+            return false;
+        }
+
+        #region Insert
+        public bool CmdInsertBlockDialog(string mblockname, bool isxref, object mInsertionpoint, object mscales, object mrotation) {
+            // A true result from RaiseActionStart means a listener cancelled the command. The
+            // method then returns false without raising an error or end notification. Every
+            // command below opens this way.
+            if (((this.Document != null) && this.Document.RaiseActionStart("CmdInsertBlockDialog")))
+            {
+                return false;
+            }
+            VdrawDialogs el1 = new VdrawDialogs(this.Document, this.Document.ActiveActionControl);
+            string name = "";
+            // The string "user" means "not given": the dialog, and later CmdInsert, ask the user
+            // for that value.
+            object insertionpoint = "user";
+            object scales = "user";
+            object rotation = "user";
+            if ((mblockname != null) && (mblockname != "user"))
+            {
+                name = mblockname;
+            }
+            if (mInsertionpoint is double[])
+            {
+                insertionpoint = mInsertionpoint;
+            }
+            if (mscales is double[])
+            {
+                scales = mscales;
+            }
+            // Only a boxed double is taken as a rotation. A boxed int or float fails the "is
+            // double" test and is left as "user".
+            if (mrotation is double)
+            {
+                rotation = mrotation;
+            }
+            InsertBlockDialog dialog = InsertBlockDialog.Show(this.Document, this.Document.ActiveActionControl, isxref, name, insertionpoint, scales, rotation);
+            // The dialog's values are read back before its result is checked, because it may have
+            // replaced the caller's values. On cancel they are discarded.
+            name = dialog.blockname;
+            insertionpoint = dialog.insertionPoint;
+            scales = dialog.scales;
+            rotation = dialog.rotationAngle;
+            if (dialog.DialogResult != DialogResult.OK)
+            {
+                if (this.Document != null)
+                {
+                    this.Document.RaiseActionError("CmdInsertBlockDialog");
+                }
+                return false;
+            }
+            object objx = "user";
+            object objy = "user";
+            object objz = "user";
+            // A string here stands for "user". Otherwise the value must be a double[] with at
+            // least three entries (x, y, z scale).
+            if (!(scales is string))
+            {
+                double[] dblScales = scales as double[];
+                objx = dblScales[0];
+                objy = dblScales[1];
+                objz = dblScales[2];
+            }
+            object ptInsPnt = "user";
+            // A double[] insertion point needs three entries and becomes a gPoint. A string passes
+            // on as "user" so CmdInsert prompts for it.
+            if (!(insertionpoint is string))
+            {
+                double[] dblPnt = insertionpoint as double[];
+                ptInsPnt = new gPoint(dblPnt[0], dblPnt[1], dblPnt[2]);
+            }
+            bool cmdInsert = this.CmdInsert(name, ptInsPnt, objx, objy, objz, rotation);
+            if (cmdInsert)
+            {
+                if (this.Document != null)
+                {
+                    this.Document.RaiseActionEnd("CmdInsertBlockDialog");
+                    return cmdInsert;
+                }
+                return cmdInsert;
+            }
+            if (this.Document != null)
+            {
+                this.Document.RaiseActionError("CmdInsertBlockDialog");
+            }
+            return cmdInsert;
+        }
+
+        /// <summary>
+        /// Every value is "user", so the dialog starts with no block name and CmdInsert asks for
+        /// anything the dialog leaves open.
+        /// </summary>
+        public bool CmdInsertBlockDialog()
+        {
+            return this.CmdInsertBlockDialog("user", false, "user", "user", "user");
+        }
+        #endregion
+
+        #region Cone
+        public static void ConeEx(vdDocument doc) {
+            vdCommandAction action1 = new vdCommandAction(doc);
+            action1.CmdCone(null, null, null, null, null);
+        }
+        public bool CmdCone(object CenterPoint, object BaseRadius, object TopRadius, object Height, object NumSegments) {
+            if (((this.Document != null) && this.Document.RaiseActionStart("CmdCone"))) {
+                return false;
+            }
+            gPoint point1;
+            double num1 = 0;
+            double num2 = 0;
+            double num3 = 0;
+            int num4 = 0;
+            // Parameters the caller leaves to the user, such as the null passed by ConeEx, are
+            // asked for interactively. The others are used as given.
+            if (IsObjectUser(CenterPoint)) {
+                Prompt("Center Point:");
+                StatusCode code1 = this.Document.ActionUtility.getUserPoint(out point1);
+                Prompt(null);
+                if (code1 != StatusCode.Success) {
+                    return this.RaiseErrorAndFail("CmdCone");
+                }
+            }
+            else {
+                // An argument that is not a gPoint becomes null here.
+                point1 = CenterPoint as gPoint;
+            }
+            if (IsObjectUser(BaseRadius)) {
+                Prompt("Base Radius:");
+                // The radius is picked with a rubber-band circle around the centre. The action's
+                // Value is read as that radius.
+                ActionCircle action1 = new ActionCircle(point1, this.Document.ActiveLayOut);
+                this.Document.ActionAdd(action1);
+                StatusCode code2 = this.Document.ActionWaitToFinish(action1);
+                Prompt(null);
+                if (code2 != StatusCode.Success) {
+                    return this.RaiseErrorAndFail("CmdCone");
+                }
+                num1 = (double)action1.Value;
+            }
+            else {
+                // This is an unboxing cast. Only a boxed double works; a boxed int throws
+                // InvalidCastException.
+                num1 = (double)BaseRadius;
+            }
+            if (IsObjectUser(TopRadius)) {
+                Prompt("Top Radius:");
+                ActionCircle action2 = new ActionCircle(point1, this.Document.ActiveLayOut);
+                this.Document.ActionAdd(action2);
+                StatusCode code3 = this.Document.ActionWaitToFinish(action2);
+                Prompt(null);
+                if (code3 != StatusCode.Success) {
+                    return this.RaiseErrorAndFail("CmdCone");
+                }
+                num2 = (double)action2.Value;
+            }
+            else {
+                num2 = (double)TopRadius;
+            }
+            if (IsObjectUser(Height)) {
+                Prompt("Height:");
+                // getUserDist returns something other than a double when the user cancels, and
+                // that counts as failure.
+                object obj1 = this.Document.ActionUtility.getUserDist(point1);
+                Prompt(null);
+                if (!(obj1 is double)) {
+                    return this.RaiseErrorAndFail("CmdCone");
+                }
+                num3 = (double)obj1;
+            }
+            else {
+                num3 = (double)Height;
+            }
+            if (IsObjectUser(NumSegments)) {
+                Prompt("Number Of Segments:");
+                StatusCode code4 = this.Document.ActionUtility.getUserInt(out num4);
+                Prompt(null);
+                if (code4 != StatusCode.Success) {
+                    return this.RaiseErrorAndFail("CmdCone");
+                }
+            }
+            else {
+                // This is an unboxing cast, so the value must be a boxed int.
+                num4 = (int)NumSegments;
+            }
+            vdPolyface face1 = new vdPolyface();
+            // Undo recording is off while the cone is built and transformed, so those steps are
+            // not stored one by one. It is re-enabled before AddItem, so only the addition lands
+            // in the undo history.
+            this.Document.UndoHistory.PushEnable(false);
+            face1.SetUnRegisterDocument(this.Document);
+            face1.CreateCone(point1, num1, num2, num3, num4);
+            face1.setDocumentDefaults();
+            // An identity matrix times User2WorldMatrix: the cone is built around a point in user
+            // coordinates and then moved into world coordinates.
+            Matrix matrix1 = new Matrix();
+            matrix1.Multiply(this.Document.User2WorldMatrix);
+            face1.Transformby(matrix1);
+            this.Document.UndoHistory.PopEnable();
+            this.Document.ActionLayout.Entities.AddItem(face1);
+            // The cone is drawn on screen at once. CmdSphere instead invalidates its new figure.
+            this.Document.ActionDrawFigure(face1);
+            if (this.Document != null) {
+                this.Document.RaiseActionEnd("CmdCone");
+            }
+            return true;
+        }
+
+        #endregion
+        #region Sphere
+        public static void SphereEx(vdDocument doc) {
+            vdCommandAction action1 = new vdCommandAction(doc);
+            action1.CmdSphere(null, null, null, null);
+        }
+        /// <summary>
+        /// Follows the same prompt-or-use-argument pattern as CmdCone. The two segment counts set
+        /// the sphere's vertical and horizontal subdivisions.
+        /// </summary>
+        public bool CmdSphere(object Center, object Radius, object longitudinalsegs, object latitudinalsegs) {
+            if (((this.Document != null) && this.Document.RaiseActionStart("CmdSphere"))) {
+                return false;
+            }
+            gPoint point1;
+            double num1 = 0;
+            int num2 = 0;
+            int num3 = 0;
+            if (IsObjectUser(Center)) {
+                Prompt("Center Point:");
+                StatusCode code1 = this.Document.ActionUtility.getUserPoint(out point1);
+                Prompt(null);
+                if (code1 != StatusCode.Success) {
+                    return this.RaiseErrorAndFail("CmdSphere");
+                }
+            }
+            else {
+                point1 = Center as gPoint;
+            }
+            if (IsObjectUser(Radius)) {
+                Prompt("Radius:");
+                ActionCircle action1 = new ActionCircle(point1, this.Document.ActiveLayOut);
+                this.Document.ActionAdd(action1);
+                StatusCode code2 = this.Document.ActionWaitToFinish(action1);
+                Prompt(null);
+                if (code2 != StatusCode.Success) {
+                    return this.RaiseErrorAndFail("CmdSphere");
+                }
+                num1 = (double)action1.Value;
+            }
+            else {
+                num1 = (double)Radius;
+            }
+            if (IsObjectUser(longitudinalsegs)) {
+                Prompt("Number Of Vertical Segments:");
+                StatusCode code3 = this.Document.ActionUtility.getUserInt(out num2);
+                Prompt(null);
+                if (code3 != StatusCode.Success) {
+                    return this.RaiseErrorAndFail("CmdSphere");
+                }
+            }
+            else {
+                num2 = (int)longitudinalsegs;
+            }
+            if (IsObjectUser(latitudinalsegs)) {
+                Prompt("Number Of Horizontal Segments:");
+                StatusCode code4 = this.Document.ActionUtility.getUserInt(out num3);
+                Prompt(null);
+                if (code4 != StatusCode.Success) {
+                    return this.RaiseErrorAndFail("CmdSphere");
+                }
+            }
+            else {
+                num3 = (int)latitudinalsegs;
+            }
+            vdPolyface item = new vdPolyface();
+            // Undo is suspended while the sphere is built, as in CmdCone, so only the AddItem
+            // below is recorded.
+            this.Document.UndoHistory.PushEnable(false);
+            item.SetUnRegisterDocument(this.Document);
+            item.CreateSphere(point1, num1, num2, num3);
+            item.setDocumentDefaults();
+            Matrix matrix1 = new Matrix();
+            matrix1.Multiply(this.Document.User2WorldMatrix);
+            item.Transformby(matrix1);
+            this.Document.UndoHistory.PopEnable();
+            this.Document.ActionLayout.Entities.AddItem(item);
+            item.Invalidate();
+            if (this.Document != null) {
+                this.Document.RaiseActionEnd("CmdSphere");
+            }
+            return true;
+        }
+
+        #endregion
+        #region Xref
+        public static void CmdXrefEx(vdDocument doc) {
+            vdCommandAction action1 = new vdCommandAction(doc);
+            action1.CmdXref(null, null, null, null, null, 0);
+        }
+        public bool CmdXref(string CommandOption, string XrefName, object InsertionPoint, object Scales, object RotationAngle, short ToBack) {
+            // A null, empty or whitespace option opens the external reference manager before the
+            // start notification. The method then carries on: null options end with an error
+            // below, and whitespace options match no branch and also end with an error.
+            if (CommandOption == null || string.IsNullOrWhiteSpace(CommandOption))
+            {
+                frmXrefManager.Show(Document);
+            }
+            if (((this.Document != null) && this.Document.RaiseActionStart("CmdXref"))) {
+                return false;
+            }
+            if (((null == CommandOption) || (null == CommandOption))) {
+                if ((this.Document != null)) {
+                    this.Document.RaiseActionError("CmdXref");
+                }
+                return false;
+            }
+            if (((null == XrefName) || (null == XrefName))) {
+                if ((this.Document != null)) {
+                    this.Document.RaiseActionError("CmdXref");
+                }
+                return false;
+            }
+            bool flag1 = false;
+            // Options are compared in invariant upper case, so "a" and "A" both attach. Known
+            // options: A attach, R reload, D detach, B bind, U unload.
+            string text1 = CommandOption.ToUpper(CultureInfo.InvariantCulture);
+            // Opens one undo group named XREF. It is closed below after whichever branch ran.
+            this.Document.UndoHistory.StoreUndoGroup(true, "XREF");
+            if ((text1 == "A")) {
+                // The block takes its name from the file name without folder or extension, e.g.
+                // "C:\\x\\plan.dwg" gives "plan".
+                string text2 = MiviTro.Professional.Utilities.vdGlobals.GetFileNameWithoutExtension(XrefName);
+                vdBlock block1 = this.Document.Blocks.FindName(text2);
+                // An ordinary block with that name blocks the attach. A deleted one is revived and
+                // reused; a live one makes the method throw.
+                if (((null != block1) && !(block1.IsXref))) {
+                    if (block1.Deleted) {
+                        block1.Deleted = false;
+                    }
+                    else {
+                        throw new vdGeneralException("Cannot attach , Blockname present.");
+                    }
+                }
+                if ((null == block1)) {
+                    block1 = this.Document.Blocks.Add(text2);
+                }
+                block1.ExternalReferencePath = XrefName;
+                block1.Deleted = false;
+                if ((null != block1.ExternalReference)) {
+                    // The block origin follows the base point of the referenced drawing once it
+                    // has loaded.
+                    block1.Origin = block1.ExternalReference.BasePoint;
+                }
+                object obj1 = "user";
+                object obj2 = "user";
+                // Only the first two scale entries are used. If both are exactly 1, they are
+                // replaced by the unit factor for the reference's InsUnits. For example, a factor
+                // of 0.001 gives x and y scales of 0.001; any other pair is kept as given.
+                if ((Scales is double[])) {
+                    obj1 = ((double[])Scales)[0];
+                    obj2 = ((double[])Scales)[1];
+                    if (((obj1.Equals(1d) && obj2.Equals(1d)) && (null != block1.ExternalReference))) {
+                        double num1 = this.Document.getInsUnitScale(block1.ExternalReference.InsUnits);
+                        obj1 = num1;
+                        obj2 = num1;
+                    }
+                }
+                flag1 = this.CmdInsert(block1.Name, InsertionPoint, obj1, obj2, RotationAngle);
+                if ((ToBack != 0)) {
+                    vdInsert objA = null;
+                    if (flag1) {
+                        // The new insert is taken to be the last entity in the layout. If it is
+                        // not a vdInsert of this block, the attach counts as failed.
+                        objA = this.Document.ActionLayout.Entities.ListPosition.Last() as vdInsert;
+                        if (((objA == null) || !ReferenceEquals(objA.Block, block1))) {
+                            flag1 = false;
+                        }
+                    }
+                    if ((objA != null)) {
+                        // When ToBack is non-zero, the new insert is moved in the drawing order
+                        // with ChangeOrder.
+                        this.Document.ActionLayout.Entities.ChangeOrder(objA, true);
+                    }
+                }
+            }
+            else if ((text1 == "R")) {
+                this.Document.TopMostDocumet.ExternalReferences.ReloadDocument(XrefName);
+                this.Document.ActiveRender.Invalidate(false);
+                flag1 = true;
+            }
+            else if ((text1 == "D")) {
+                if ((XrefName == "*")) {
+                    // For "*", the distinct file names are gathered first. Detaching while
+                    // enumerating ExternalReferences would change the collection being iterated.
+                    StringArray arrayList1 = new StringArray();
+                    foreach (vdDocument document1 in this.Document.TopMostDocumet.ExternalReferences) {
+                        string text3 = MiviTro.Professional.Utilities.vdGlobals.GetFileName(document1.FileName);
+                        if (!arrayList1.Contains(text3, true)) {
+                            arrayList1.AddItem(text3);
+                        }
+                    }
+                    foreach (string text4 in arrayList1) {
+                        // The non-short-circuit | makes every name get processed. The result is
+                        // true if at least one detach succeeded.
+                        flag1 = (this.Document.TopMostDocumet.ExternalReferences.DetachDocument(text4) | flag1);
+                    }
+                }
+                else {
+                    flag1 = this.Document.TopMostDocumet.ExternalReferences.DetachDocument(XrefName);
+                }
+                if (flag1) {
+                    this.Document.ActiveRender.Invalidate(false);
+                }
+            }
+            else if ((text1 == "B")) {
+                if ((XrefName == "*")) {
+                    StringArray arrayList2 = new StringArray();
+                    foreach (vdDocument document2 in this.Document.TopMostDocumet.ExternalReferences) {
+                        string text5 = MiviTro.Professional.Utilities.vdGlobals.GetFileName(document2.FileName);
+                        if (!arrayList2.Contains(text5, true)) {
+                            arrayList2.AddItem(text5);
+                        }
+                    }
+                    foreach (string text6 in arrayList2) {
+                        // As with detach, every collected name is bound, and the result is true if
+                        // any bind succeeded.
+                        flag1 = (this.Document.TopMostDocumet.ExternalReferences.BindDocument(text6) | flag1);
+                    }
+                }
+                else {
+                    flag1 = this.Document.TopMostDocumet.ExternalReferences.BindDocument(XrefName);
+                }
+            }
+            else if ((text1 == "U")) {
+                this.Document.TopMostDocumet.ExternalReferences.UnloadDocument(XrefName);
+                this.Document.ActiveRender.Invalidate(false);
+                flag1 = true;
+            }
+            this.Document.UndoHistory.StoreUndoGroup(false, "XREF");
+            if (flag1) {
+                if ((this.Document != null)) {
+                    this.Document.RaiseActionEnd("CmdXref");
+                }
+            }
+            else if ((this.Document != null)) {
+                this.Document.RaiseActionError("CmdXref");
+            }
+            return flag1;
+        }
+
+        #endregion
+        #region Image
+        public static void ImageEx(vdDocument doc) {
+            vdCommandAction action1 = new vdCommandAction(doc);
+            // An empty file name makes the string overload open a file dialog.
+            action1.CmdImage("", null);
+        }
+        public bool CmdImage(vdImage image, object InsertionPoint) {
+            if (((this.Document != null) && this.Document.RaiseActionStart("CmdImage"))) {
+                return false;
+            }
+            if (((image != null) && (null != image.ImageDefinition))) {
+                gPoint point1;
+                vdSelection selection1 = new vdSelection();
+                // The one-item selection only feeds the drag preview while the user places the
+                // image. Its events are frozen so the document's selection handlers are not
+                // triggered.
+                selection1.FreezeEvents = true;
+                selection1.AddItem(image, false, vdSelection.AddItemCheck.Nochecking);
+                if (IsObjectUser(InsertionPoint)) {
+                    Prompt("Insertion Point:");
+                    // The drag starts from the world origin expressed in user coordinates.
+                    ActionGetTranfromSelection action1 = new ActionGetTranfromSelection(this.Document.World2UserMatrix.Transform(new gPoint()), this.Document.ActiveLayOut, selection1, ActionTransformParameter.Translation);
+                    action1.ValueTypeProp = BaseAction.valueType.POINT;
+                    this.Document.ActionAdd(action1);
+                    StatusCode code1 = this.Document.ActionWaitToFinish(action1);
+                    Prompt(null);
+                    if (((code1 != StatusCode.Success) || !(action1.Value is gPoint))) {
+                        return this.RaiseErrorAndFail("CmdImage");
+                    }
+                    // A copy is taken so later changes to the action's value do not move the
+                    // image.
+                    point1 = new gPoint((gPoint)action1.Value);
+                }
+                else {
+                    point1 = InsertionPoint as gPoint;
+                }
+                // The point is in user coordinates and is stored in world coordinates.
+                image.InsertionPoint = this.Document.User2WorldMatrix.Transform(point1);
+                image.Update();
+                image.Invalidate();
+                this.Document.ActionLayout.Entities.AddItem(image);
+                if ((this.Document != null)) {
+                    this.Document.RaiseActionEnd("CmdImage");
+                }
+                return true;
+            }
+            return this.RaiseErrorAndFail("CmdImage");
+        }
+
+        /// <summary>
+        /// A null file name fails. An empty one asks for a file. Any other value is used as the
+        /// path.
+        /// </summary>
+        public bool CmdImage(string FileName, object InsertionPoint) {
+            if (((this.Document != null) && this.Document.RaiseActionStart("CmdImage"))) {
+                return false;
+            }
+            string text1 = "";
+            if (((null != FileName) && (null != FileName))) {
+                if ((FileName == "")) {
+                    text1 = this.Document.GetOpenImageFileDlg();
+                    if ((null == text1)) {
+                        return this.RaiseErrorAndFail("CmdImage");
+                    }
+                }
+                else {
+                    text1 = FileName;
+                }
+                // An existing definition found by FindFullPathName is reused only when
+                // FindFullPathFileName also finds it for this path. Otherwise a new definition is
+                // added under a free numbered name.
+                vdImageDef def1 = this.Document.Images.FindFullPathName(text1);
+                if ((null != def1)) {
+                    vdImageDef def2 = this.Document.Images.FindFullPathFileName(text1);
+                    if ((null == def2)) {
+                        string text2 = MiviTro.Professional.Utilities.vdGlobals.GetFileNameWithoutExtension(text1);
+                        string text3 = text2;
+                        // Tries name_1 up to name_999. For example, "plan.png" while "plan" is
+                        // taken gives "plan_1". If all 999 are taken, the loop ends with
+                        // "plan_999" whatever FindName returned.
+                        for (int num1 = 1; (num1 < 1000); num1++) {
+                            text3 = (text2 + "_" + Convert.ToString(num1));
+                            if ((null == this.Document.Images.FindName(text3))) {
+                                break;
+                            }
+                        }
+                        def1 = this.Document.Images.Add(text3, text1);
+                        def1.ActiveFrame = 0;
+                    }
+                    else {
+                        def1 = def2;
+                    }
+                }
+                else {
+                    def1 = this.Document.Images.Add(text1);
+                    if ((null == def1)) {
+                        return this.RaiseErrorAndFail("CmdImage");
+                    }
+                }
+                vdImage item = new vdImage();
+                item.SetUnRegisterDocument(this.Document);
+                item.setDocumentDefaults();
+                item.ImageDefinition = def1;
+                item.ImageScale = 1;
+                // A definition with a PDF image size gets white as its transparent colour, and the
+                // image is scaled by that size's x value instead of 1.
+                if ((item.ImageDefinition.PDFImageSize != (gPoint)null)) {
+                    def1.Transparency = System.Drawing.Color.White;
+                    item.Display |= VdConstImg.VdImageTransparent;
+                    item.ImageScale = item.ImageDefinition.PDFImageSize.x;
+                }
+                // The nested CmdImage raises its own start and end or error notifications. A
+                // successful insert therefore reports CmdImage twice: once from the inner call and
+                // once here.
+                item.Transformby(this.Document.User2WorldMatrix);
+                if (this.CmdImage(item, InsertionPoint)) {
+                    if ((this.Document != null)) {
+                        this.Document.RaiseActionEnd("CmdImage");
+                    }
+                    return true;
+                }
+            }
+            return this.RaiseErrorAndFail("CmdImage");
+        }
+
+        #endregion
+        #region TextStyle
+        public static void CmdTextStyleDialogEx(vdDocument doc) {
+            vdCommandAction action1 = new vdCommandAction(doc);
+            action1.CmdTextStyle("", null, null, null);
+        }
+        public bool CmdTextStyle(object StyleName, object FontFileName, object Height, object Width) {
+            if (((this.Document != null) && this.Document.RaiseActionStart("CmdTextStyle"))) {
+                return false;
+            }
+            // A null or empty style name opens the text style dialog instead of creating a style.
+            if (((StyleName == null) || ((StyleName is string) && ((((string)StyleName)) == "")))) {
+                if ((frmTextStyle.Show(this.Document) == DialogResult.OK)) {
+                    if ((this.Document != null)) {
+                        this.Document.RaiseActionEnd("CmdTextStyle");
+                    }
+                    return true;
+                }
+                if ((this.Document != null)) {
+                    this.Document.RaiseActionError("CmdTextStyle");
+                }
+                return false;
+            }
+            if ((StyleName is string)) {
+                string text1 = (string)StyleName;
+                if ((((FontFileName is string) && (null != FontFileName)) && ((((string)FontFileName)) != ""))) {
+                    string text2 = (string)FontFileName;
+                    // Height and Width must both be boxed doubles that are zero or greater.
+                    // Otherwise nothing is created and an error is raised.
+                    if ((((Height is double) && (((double)Height) >= 0))) && (((Width is double) && (((double)Width) >= 0))))
+                    {
+                        double num1 = (double)Height;
+                        double num2 = (double)Width;
+                        // Adding the style and setting it up form a single undo step.
+                        this.Document.UndoHistory.StoreUndoGroup(true, "TEXTSTYLE");
+                        vdTextstyle style1 = this.Document.TextStyles.Add(text1);
+                        style1.FontFile = text2;
+                        style1.Height = num1;
+                        style1.Update();
+                        style1.setDocumentDefaults();
+                        this.Document.UndoHistory.StoreUndoGroup(false, "TEXTSTYLE");
+                        if ((this.Document != null)) {
+                            this.Document.RaiseActionEnd("CmdTextStyle");
+                        }
+                        return true;
+                    }
+                }
+            }
+            if ((this.Document != null)) {
+                this.Document.RaiseActionError("CmdTextStyle");
+            }
+            return false;
+        }
+
+        #endregion
+        #region DimStyle
+        public static void CmdDimStyleDialogEx(vdDocument doc) {
+            vdCommandAction action1 = new vdCommandAction(doc);
+            action1.CmdDimStyleDialog();
+        }
+
+        /// <summary>
+        /// Shows the dimension style dialog. Only an OK result raises the end notification.
+        /// </summary>
+        public bool CmdDimStyleDialog()
+        {
+            if ((this.Document != null) && this.Document.RaiseActionStart("CmdDimStyleDialog"))
+            {
+                return false;
+            }
+            if (frmDimStyle.Show(this.Document) == DialogResult.OK)
+            {
+                if (this.Document != null)
+                {
+                    this.Document.RaiseActionEnd("CmdDimStyleDialog");
+                }
+                return true;
+            }
+            if (this.Document != null)
+            {
+                this.Document.RaiseActionError("CmdDimStyleDialog");
+            }
+            return true;
+        }
+
+        #endregion
+        #region MakeBlock
+        public static void MakeBlockEx(vdDocument doc) {
+            vdCommandAction action1 = new vdCommandAction(doc);
+            action1.CmdMakeBlock(null, null, null);
+        }
+        public bool CmdMakeBlock(object BlockName, object InsertionPoint, object SelectionSet) {
+            if (((this.Document != null) && this.Document.RaiseActionStart("CmdMakeBlock"))) {
+                return false;
+            }
+            vdBlock block1;
+            gPoint point1;
+            gPoint origin;
+            string text1;
+            if (IsObjectUser(BlockName)) {
+                Prompt("Block Name:");
+                text1 = this.Document.ActionUtility.getUserString();
+                Prompt(null);
+                if (((text1 == null) || (text1 == ""))) {
+                    return this.RaiseErrorAndFail("CmdMakeBlock");
+                }
+            }
+            else {
+                text1 = (string)BlockName;
+            }
+            block1 = this.Document.Blocks.FindName(text1);
+            // A name that belongs to an external reference is refused. Any other existing block is
+            // redefined.
+            if (((block1 == null) || !(block1.IsXref))) {
+                if (IsObjectUser(InsertionPoint)) {
+                    Prompt("Insertion Point:");
+                    StatusCode code1 = this.Document.ActionUtility.getUserPoint(out point1);
+                    Prompt(null);
+                    if (code1 != StatusCode.Success) {
+                        return this.RaiseErrorAndFail("CmdMakeBlock");
+                    }
+                }
+                else {
+                    point1 = InsertionPoint as gPoint;
+                }
+                // The block origin is the picked point converted to world coordinates.
+                origin = this.Document.User2WorldMatrix.Transform(point1);
+                // CmdSelect must fill the selection set read below. If it fails, no block is made
+                // and no undo group is opened.
+                if (this.CmdSelect(SelectionSet)) {
+                    this.Document.UndoHistory.StoreUndoGroup(true, "BLOCK");
+                    block1 = this.Document.Blocks.Add(text1);
+                    // Clearing the entities means redefining an existing block replaces its
+                    // contents rather than adding to them.
+                    block1.Entities.EraseAll();
+                    block1.Origin = origin;
+                    // The figures are taken from the selection set named "VDRAW_PREVIOUS_SELSET".
+                    vdSelection selection1 = this.Document.Selections.Add("VDRAW_PREVIOUS_SELSET");
+                    ResolveReferenceObjects objects1 = new ResolveReferenceObjects(block1.Entities, selection1, 0);
+                    foreach (vdFigure figure1 in selection1) {
+                        // Figures already copied, for example as references of an earlier figure,
+                        // are not added twice.
+                        if ((null == objects1.GetNewAddedOfItem(figure1))) {
+                            objects1.AddReference(figure1, false, false);
+                        }
+                        figure1.Invalidate();
+                        // The originals are marked deleted, not removed from the layout, so the
+                        // undo group can bring them back.
+                        figure1.Deleted = true;
+                        figure1.Update();
+                    }
+                    block1.Update();
+                    block1.setDocumentDefaults();
+                    selection1.Invalidate();
+                    // The selection is emptied so the deleted originals are not kept in it.
+                    selection1.RemoveAll();
+                    this.Document.UndoHistory.StoreUndoGroup(false, "BLOCK");
+                    if ((this.Document != null)) {
+                        this.Document.RaiseActionEnd("CmdMakeBlock");
+                    }
+                    return true;
+                }
+            }
+            return this.RaiseErrorAndFail("CmdMakeBlock");
+        }
+        #endregion
+        #region Open
+        public static void OpenEx(vdDocument doc) {
+            // A null result means the dialog was cancelled, and nothing is opened.
+            object objx = doc.GetOpenFileNameDlg(0, "", 0);
+            if ((objx == null)) {
+                return;
+            }
+            string text1 = (string)objx;
+            doc.Open(text1);
+            doc.Redraw(false);
+        }
+        #endregion
+        #region SaveAs
+        public static bool SaveAsEx(vdDocument doc) {
+            string text1 = "";
+            // The dialog returns the path, or null on cancel, and passes the chosen format through
+            // text1.
+            string text2 = doc.GetSaveFileNameDlg(doc.FileName, out text1);
+            if ((null == text2)) {
+                return false;
+            }
+            return doc.SaveAs(text2, null, text1);
+        }
+
+        #endregion
+        #region Save
+        public static bool SaveEx(vdDocument doc) {
+            bool result = false;
+            // A document with no file name goes through the Save As dialog. Otherwise it is
+            // written back to its current file.
+            if ((doc.FileName == "")) {
+                result = SaveAsEx(doc);
+            }
+            else {
+                result = doc.SaveAs(doc.FileName);
+            }
+            return result;
+        }
+        #endregion
+        #region NewFile
+        public static void NewEx(vdDocument doc) {
+            doc.New();
+            doc.Redraw(false);
+        }
+        #endregion
+        #region BHatch
+        public static void bhatchEx(vdDocument doc) {
+            vdCommandAction action1 = new vdCommandAction(doc);
+            action1.bHatch();
+        }
+		public void bHatch() 
+		{
+			frmGetHatchDialog.Show(null, this.Document, this.Document.ActiveActionControl);
+		}
+
+        #endregion
+        #region GetDistance
+        public static void GetDistanceEx(vdDocument doc) {
+            vdCommandAction action1 = new vdCommandAction(doc);
+            action1.cmdDistance();
+        }
+        /// <summary>
+        /// A cancelled pick still raises the end notification, not an error, but the method returns
+        /// false and distance stays 0.
+        /// </summary>
+        public bool cmdDistance(bool showdialogresult, out double distance) {
+            gPoint point1 = null;
+            distance = 0;
+            if (((this.Document != null) && this.Document.RaiseActionStart("cmdDistance"))) {
+                return false;
+            }
+            Prompt("Select First Point:");
+            StatusCode code1 = this.Document.ActionUtility.getUserPoint(out point1);
+            Prompt(null);
+            if ((null != point1)) {
+                Prompt("Select Second Point:");
+                object obj1 = this.Document.ActionUtility.getUserDist(point1);
+                Prompt(null);
+                if ((null != obj1)) {
+                    if (showdialogresult) {
+                        // The message shows the localized word "Distance" and the length formatted
+                        // in the document's linear units.
+                        MessageBox.Show(GlobalizedDictionary.Dictionary["Distance"] + " : " + Document.lunits.FormatLength((double)obj1));
+                    }
+                    distance = (double)obj1;
+                    if ((this.Document != null)) {
+                        this.Document.RaiseActionEnd("cmdDistance");
+                    }
+                    return true;
+                }
+                if ((this.Document != null)) {
+                    this.Document.RaiseActionEnd("cmdDistance");
+                }
+                return false;
+            }
+            if ((this.Document != null)) {
+                this.Document.RaiseActionEnd("cmdDistance");
+            }
+            return false;
+        }
+
+        /// <summary>
+        /// Shows the measured distance in a message box and discards the value.
+        /// </summary>
+        public void cmdDistance() {
+            double distance = 0;
+            cmdDistance(true, out distance);
+        }
+        #endregion
+        #region Area 2
+        /// <summary>
+        /// The type is "P" (pick points) or "E" (pick an entity), compared case-insensitively. Any
+        /// other value, or a non-string, fails. Area and length stay 0 unless the method succeeds.
+        /// </summary>
+        public bool CmdArea(object type, object fig, out double area, out double length) {
+            area = 0;
+            length = 0;
+            if (((this.Document != null) && this.Document.RaiseActionStart("CmdArea"))) {
+                return false;
+            }
+            string text1 = "";
+            vdFigure figure1 = null;
+            if (IsObjectUser(type)) {
+                Prompt("(P)oints / (E)ntity [(E)ntity]:");
+                // The typed answers P/p and E/e map to "Points" and "Entity". An empty answer
+                // takes the default "Entity".
+                this.Document.ActionUtility.SetAcceptedStringValues(new string[] { "Points;P;p", "Entity;E;e" }, "Entity");
+                string text2 = this.Document.ActionUtility.getUserString();
+                Prompt(null);
+                if ((text2 == null))
+                {
+                    return this.RaiseErrorAndFail("CmdArea");
+                }
+                if ((text2 == "Points"))
+                {
+                    text1 = "P";
+                }
+                else
+                {
+                    if ((text2 != "Entity"))
+                    {
+                        return this.RaiseErrorAndFail("CmdArea");
+                    }
+                    text1 = "E";
+                }
+            }
+            else if (!(type is string) || (!(((string)type).ToUpper(CultureInfo.InvariantCulture) == "P") && !(((string)type).ToUpper(CultureInfo.InvariantCulture) == "E")))
+            {
+                return this.RaiseErrorAndFail("CmdArea");
+            }
+            else
+            {
+                text1 = ((string)type).ToUpper(CultureInfo.InvariantCulture);
+            }
+            if (IsObjectUser(fig))
+            {
+                if ((text1 == "E"))
+                {
+                    Prompt("Select a Figure");
+                    gPoint point1;
+                    StatusCode code1 = this.Document.ActionUtility.getUserEntity(out figure1, out point1, vdDocument.LockLayerMethodEnum.EnableAll);
+                    Prompt(null);
+                    if (code1 != StatusCode.Success)
+                    {
+                        return this.RaiseErrorAndFail("CmdArea");
+                    }
+                }
+                else
+                {
+                    if (!(text1 == "P"))
+                    {
+                        return this.RaiseErrorAndFail("CmdArea");
+                    }
+                    // In points mode, the user draws a polyline and its area is measured.
+                    figure1 = getUserPolyline();
+                }
+            }
+            else
+            {
+                figure1 = fig as vdFigure;
+            }
+            // A curve gives both area and length. A hatch gives the sum over every curve of every
+            // boundary loop. A 3D face gives area only, with length left at 0. Any other figure,
+            // or null, fails.
+            vdCurve curve1 = figure1 as vdCurve;
+            if ((null != curve1))
+            {
+                area = curve1.Area();
+                length = curve1.Length();
+            }
+            else
+            {
+                vdPolyhatch hatch1 = figure1 as vdPolyhatch;
+                if ((null != hatch1))
+                {
+                    area = 0;
+                    length = 0;
+                    foreach (vdCurves curves1 in hatch1.PolyCurves) {
+                        foreach (vdCurve curve2 in curves1) {
+                            area += curve2.Area();
+                            length += curve2.Length();
+                        }
+                    }
+                }
+                else
+                {
+                    vd3DFace face1 = figure1 as vd3DFace;
+                    if ((null == face1))
+                    {
+                        return this.RaiseErrorAndFail("CmdArea");
+                    }
+                    area = face1.Area();
+                }
+            }
+            if ((this.Document != null))
+            {
+                this.Document.RaiseActionEnd("CmdArea");
+            }
+            return true;
+        }
+
+        #endregion
+        #region Slice
+        /// <summary>
+        /// Runs CmdSlice with every argument left to the user.
+        /// </summary>
+        public static void SliceEx(vdDocument doc) {
+            vdCommandAction action1 = new vdCommandAction(doc);
+            action1.CmdSlice(null, null, null, null);
+        }
+        #endregion
+
+    }
+}

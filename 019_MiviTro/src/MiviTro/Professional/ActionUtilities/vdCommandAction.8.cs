@@ -1,0 +1,785 @@
+namespace MiviTro.Professional.ActionUtilities
+{
+    using System;
+    using System.Drawing;
+    using Microsoft.VisualBasic.CompilerServices;
+    using MiviTro.Actions;
+    using MiviTro.Generics;
+    using MiviTro.Render;
+    using MiviTro.Serialize;
+    using MiviTro.Professional.CommandActions;
+    using MiviTro.Professional.Constants;
+    using MiviTro.Professional.vdCollections;
+    using MiviTro.Professional.vdFigures;
+    using MiviTro.Professional.vdLayOuts;
+    using MiviTro.Professional.vdObjects;
+    using MiviTro.Professional.vdPrimaries;
+    using MiviTro.Geometry;
+
+    public sealed partial class vdCommandAction : BaseObject, IvdCommandAction
+    {
+        /// <summary>
+        /// Adds one dimension of the given Type and returns true only when it was added to the
+        /// active layout. DefPoints can ask for user picks, or be a vdFigure, a gPoints holding 2
+        /// (line) or 3 (arc centre, start, end) user-space points, or an object[] of {vdFigure,
+        /// gPoint pick point}. Any other DefPoints leaves figure null and ends in failure.
+        /// </summary>
+        private bool CmdDim(VdConstDimType Type, object DefPoints, object Position, double Rotation, bool AutoRotated)
+        {
+            // A true result from RaiseActionStart cancels the command. It returns false without
+            // raising an error or end event.
+            if ((this.Document != null) && this.Document.RaiseActionStart("CmdDim"))
+            {
+                return false;
+            }
+            // This copy of World2UserMatrix is written back after the loop on every exit path,
+            // including failures.
+            Matrix matrix = new Matrix(this.Document.World2UserMatrix);
+            Matrix matrix2 = this.Document.User2WorldMatrix;
+            bool flag = false;
+            vdFigure figure = null;
+            object[] objArray = null;
+            ActionDimension action = null;
+            vdDimension entity = null;
+            double radius = 0.0;
+            gPoint point2 = null;
+            gPoint point3 = null;
+            gPoint point4 = null;
+            gPoint point8 = null;
+            int num = -1;
+            double num2 = 0.0;
+            bool flag3 = true;
+            // This loop runs once. Every break jumps to the shared cleanup below, which restores
+            // World2UserMatrix and raises RaiseActionError.
+            do
+            {
+                if (this.IsObjectUser(DefPoints))
+                {
+                    if ((Type == VdConstDimType.dim_Diameter) || (Type == VdConstDimType.dim_Radial))
+                    {
+                        this.Prompt("Select a Circle or Arc:");
+                        StatusCode userEntity = this.Document.ActionUtility.getUserEntity(out figure, out point4, vdDocument.LockLayerMethodEnum.EnableAll);
+                        this.Prompt(null);
+                        if (userEntity != StatusCode.Success)
+                        {
+                            break;
+                        }
+                        // The picked circle or arc and its pick point go back in through the
+                        // object[] form. The events for this command are raised here, and the
+                        // method returns before the shared cleanup.
+                        flag = this.CmdDim(Type, new object[] { figure, point4 }, Position, Rotation);
+                        if (flag)
+                        {
+                            if (this.Document != null)
+                            {
+                                this.Document.RaiseActionEnd("CmdDim");
+                            }
+                        }
+                        else if (this.Document != null)
+                        {
+                            this.Document.RaiseActionError("CmdDim");
+                        }
+                        return flag;
+                    }
+                    if (Type == VdConstDimType.dim_Angular)
+                    {
+                        this.Prompt("Angle Vertex:");
+                    }
+                    else
+                    {
+                        this.Prompt("First Point:");
+                    }
+                    StatusCode code2 = this.Document.ActionUtility.getUserPoint(out point2);
+                    this.Prompt(null);
+                    if (code2 != StatusCode.Success)
+                    {
+                        break;
+                    }
+                    if (Type == VdConstDimType.dim_Angular)
+                    {
+                        this.Prompt("First Angle Endpoint:");
+                    }
+                    else
+                    {
+                        this.Prompt("Second Point:");
+                    }
+                    StatusCode code3 = this.Document.ActionUtility.getUserRefPoint(point2, out point3);
+                    this.Prompt(null);
+                    if (code3 != StatusCode.Success)
+                    {
+                        break;
+                    }
+                    if (Type == VdConstDimType.dim_Angular)
+                    {
+                        this.Prompt("Second Angle Endpoint:");
+                        StatusCode code = this.Document.ActionUtility.getUserRefPoint(point2, out point8);
+                        this.Prompt(null);
+                        if (code != StatusCode.Success)
+                        {
+                            break;
+                        }
+                    }
+                }
+                else
+                {
+                    if (DefPoints is vdFigure)
+                    {
+                        vdFigure figure2 = DefPoints as vdFigure;
+                        if (figure2 == null)
+                        {
+                            break;
+                        }
+                        figure = figure2;
+                        // The first MID osnap point of the figure stands in for a user pick point
+                        // on it.
+                        vdOsnapPoints osnapPoints = new vdOsnapPoints(null, null, 50, 0.0, 0.0);
+                        if (!figure.getOsnapPoints(new Matrix(), OsnapMode.MID, null, null, -1, osnapPoints))
+                        {
+                            break;
+                        }
+                        objArray = new object[] { figure, osnapPoints[0] };
+                    }
+                    else if (DefPoints is gPoints)
+                    {
+                        gPoints points = DefPoints as gPoints;
+                        if (points.Count == 2)
+                        {
+                            // The figure is a temporary one built from raw points, so it is never
+                            // stored as the dimension's ReferenceObj.
+                            flag3 = false;
+                            // This converts the points to world space in place. The pick point is
+                            // then taken back to user space with the saved World2User copy,
+                            // because object[] pick points are user-space.
+                            matrix2.Transform(points);
+                            figure = new vdLine(points[0], points[1]);
+                            objArray = new object[] { figure, matrix.Transform(points[0]) };
+                        }
+                        else
+                        {
+                            if (points.Count != 3)
+                            {
+                                break;
+                            }
+                            flag3 = false;
+                            vdArc arc = new vdArc();
+                            figure = arc;
+                            arc.Center = points[0];
+                            // The radius is the distance from centre to start. For centre (0,0)
+                            // and points[1] (3,4) the radius is 5, and points[2] only sets the end
+                            // angle.
+                            arc.Radius = arc.Center.Distance3D(points[1]);
+                            arc.StartAngle = arc.Center.GetAngle(points[1]);
+                            arc.EndAngle = arc.Center.GetAngle(points[2]);
+                            // The arc is built in user coordinates and then moved to world, while
+                            // points[1] is kept in user space as the pick point.
+                            arc.Transformby(matrix2);
+                            objArray = new object[] { figure, points[1] };
+                        }
+                    }
+                    else if (DefPoints is object[])
+                    {
+                        objArray = (object[])DefPoints;
+                        if (objArray.Length != 2)
+                        {
+                            break;
+                        }
+                        vdFigure figure3 = objArray[0] as vdFigure;
+                        if ((figure3 == null) || !(objArray[1] is gPoint))
+                        {
+                            break;
+                        }
+                        figure = figure3;
+                    }
+                    if (figure == null)
+                    {
+                        break;
+                    }
+                    if (Type == VdConstDimType.dim_Angular)
+                    {
+                        vdArc arc2 = null;
+                        if (figure is vdArc)
+                        {
+                            arc2 = figure as vdArc;
+                        }
+                        else
+                        {
+                            if (!(figure is vdPolyline))
+                            {
+                                break;
+                            }
+                            vdPolyline polyline = figure as vdPolyline;
+                            // Spline-fitted polylines are refused. Only a true arc segment under
+                            // the pick point can give an angular dimension.
+                            if ((polyline.SPlineFlag != vdPline.SplineFlagEnum.Nothing) || !(objArray[1] is gPoint))
+                            {
+                                break;
+                            }
+                            gPoint point9 = new gPoint(objArray[1] as gPoint);
+                            point9 = this.Document.User2WorldMatrix.Transform(point9);
+                            vdCurve segmentAtPoint = polyline.GetSegmentAtPoint(point9);
+                            if (segmentAtPoint is vdLine)
+                            {
+                                break;
+                            }
+                            arc2 = segmentAtPoint as vdArc;
+                            if (arc2 == null)
+                            {
+                                break;
+                            }
+                            num = polyline.SegmentIndexFromPoint(point9, Globals.DefaultPointEquality);
+                            if (num == -1)
+                            {
+                                break;
+                            }
+                        }
+                        if (arc2 != null)
+                        {
+                            // The centre is taken into the arc's ECS so that Polar with StartAngle
+                            // and EndAngle gives the arc's end points. All three points then go
+                            // ECS to world to user.
+                            point2 = arc2.ECSMatrix.GetInvertion().Transform(arc2.Center);
+                            point3 = gPoint.Polar(point2, arc2.StartAngle, arc2.Radius);
+                            point8 = gPoint.Polar(point2, arc2.EndAngle, arc2.Radius);
+                            point2 = arc2.ECSMatrix.Transform(point2);
+                            point2 = this.Document.World2UserMatrix.Transform(point2);
+                            point3 = arc2.ECSMatrix.Transform(point3);
+                            point3 = this.Document.World2UserMatrix.Transform(point3);
+                            point8 = arc2.ECSMatrix.Transform(point8);
+                            point8 = this.Document.World2UserMatrix.Transform(point8);
+                        }
+                    }
+                    else if ((Type == VdConstDimType.dim_Diameter) || (Type == VdConstDimType.dim_Radial))
+                    {
+                        point4 = objArray[1] as gPoint;
+                        // Pick points are user-space, and closest-point queries need world space.
+                        point4 = this.Document.User2WorldMatrix.Transform(point4);
+                        if (figure is vdCircle)
+                        {
+                            point4 = ((vdCircle)figure).getClosestPointTo(point4);
+                            if (point4 == null)
+                            {
+                                break;
+                            }
+                            point4 = figure.ECSMatrix.GetInvertion().Transform(point4);
+                            radius = ((vdCircle)figure).Radius;
+                            point2 = figure.ECSMatrix.GetInvertion().Transform(((vdCircle)figure).Center);
+                            // This snaps the point onto the circle in ECS at exactly the radius.
+                            // For centre (0,0), radius 2 and a closest point near (2.01,0), it
+                            // gives (2,0).
+                            point4 = gPoint.Polar(point2, Globals.GetAngle(point2, point4), radius);
+                        }
+                        else if (figure is vdArc)
+                        {
+                            point4 = ((vdArc)figure).getClosestPointTo(point4);
+                            if (point4 == null)
+                            {
+                                break;
+                            }
+                            point4 = figure.ECSMatrix.GetInvertion().Transform(point4);
+                            radius = ((vdArc)figure).Radius;
+                            point2 = figure.ECSMatrix.GetInvertion().Transform(((vdArc)figure).Center);
+                            point4 = gPoint.Polar(point2, Globals.GetAngle(point2, point4), radius);
+                        }
+                        else
+                        {
+                            if (!(figure is vdPolyline))
+                            {
+                                break;
+                            }
+                            vdPolyline pline = figure as vdPolyline;
+                            point4 = objArray[1] as gPoint;
+                            point4 = this.Document.User2WorldMatrix.Transform(point4);
+                            // SegmentIndexFromPoint returns -1 when the pick is on no segment, and
+                            // that ends the command as a failure.
+                            num = pline.SegmentIndexFromPoint(point4, Globals.DefaultPointEquality);
+                            if (num == -1)
+                            {
+                                break;
+                            }
+                            vdCurve figureAtSegmentIndex = pline.GetFigureAtSegmentIndex(num);
+                            if ((figureAtSegmentIndex == null) || !(figureAtSegmentIndex is vdArc))
+                            {
+                                break;
+                            }
+                            if (Type == VdConstDimType.dim_Radial)
+                            {
+                                // The arc segment is dimensioned by a nested call. The new
+                                // dimension is taken as the last entity in the layout and then
+                                // linked to the whole polyline, with the segment index in param1.
+                                flag = this.CmdDim(VdConstDimType.dim_Radial, new object[] { figureAtSegmentIndex, objArray[1] }, Position, Rotation);
+                                if (flag)
+                                {
+                                    entity = this.Document.ActionLayout.Entities.Last as vdDimension;
+                                }
+                            }
+                            else if (Type == VdConstDimType.dim_Diameter)
+                            {
+                                flag = this.CmdDim(VdConstDimType.dim_Diameter, new object[] { figureAtSegmentIndex, objArray[1] }, Position, Rotation);
+                                if (flag)
+                                {
+                                    entity = this.Document.ActionLayout.Entities.Last as vdDimension;
+                                }
+                            }
+                            if (entity != null)
+                            {
+                                if (figure is vdPolyline)
+                                {
+                                    entity.ReferenceObj = figure;
+                                    entity.param1 = num;
+                                }
+                                if (flag)
+                                {
+                                    if (this.Document != null)
+                                    {
+                                        this.Document.RaiseActionEnd("CmdDim");
+                                    }
+                                }
+                                else if (this.Document != null)
+                                {
+                                    this.Document.RaiseActionError("CmdDim");
+                                }
+                            }
+                            // Events are raised here only when a nested dimension was found. The
+                            // method returns before the shared cleanup.
+                            return flag;
+                        }
+                        if (Type == VdConstDimType.dim_Diameter)
+                        {
+                            // For a diameter, the centre is moved to the point opposite point4.
+                            // With centre (0,0), radius 2 and point4 (2,0), the angle from point4
+                            // to the centre is π, so point2 becomes (-2,0) and the two ends span
+                            // the diameter.
+                            point2 = gPoint.Polar(point2, Globals.GetAngle(point4, point2), radius);
+                        }
+                        // Radial and diameter points are in the figure's ECS, so the finished
+                        // dimension is moved by that ECS instead of by User2World.
+                        matrix2 = figure.ECSMatrix;
+                    }
+                    else
+                    {
+                        if ((Type != VdConstDimType.dim_Aligned) && (Type != VdConstDimType.dim_Horizontal))
+                        {
+                            break;
+                        }
+                        if (figure is vdLine)
+                        {
+                            point2 = ((vdLine)figure).StartPoint;
+                            point3 = ((vdLine)figure).EndPoint;
+                            point2 = this.Document.World2UserMatrix.Transform(point2);
+                            point3 = this.Document.World2UserMatrix.Transform(point3);
+                        }
+                        else
+                        {
+                            if (!(figure is vdPolyline))
+                            {
+                                break;
+                            }
+                            vdPolyline polyline3 = figure as vdPolyline;
+                            point4 = objArray[1] as gPoint;
+                            point4 = this.Document.User2WorldMatrix.Transform(point4);
+                            num = polyline3.SegmentIndexFromPoint(point4, Globals.DefaultPointEquality);
+                            if (num == -1)
+                            {
+                                break;
+                            }
+                            vdCurve obj2 = polyline3.GetFigureAtSegmentIndex(num);
+                            if (obj2 == null)
+                            {
+                                break;
+                            }
+                            if (obj2 is vdLine)
+                            {
+                                // A straight polyline segment is dimensioned as aligned, even when
+                                // Horizontal was asked for. The last layout entity is then tied to
+                                // the polyline and its segment index.
+                                flag = this.CmdDim(VdConstDimType.dim_Aligned, new object[] { obj2, objArray[1] }, Position, Rotation);
+                                entity = this.Document.ActionLayout.Entities.Last as vdDimension;
+                                if (entity != null)
+                                {
+                                    if (figure is vdPolyline)
+                                    {
+                                        entity.ReferenceObj = figure;
+                                        entity.param1 = num;
+                                    }
+                                    if (flag)
+                                    {
+                                        if (this.Document != null)
+                                        {
+                                            this.Document.RaiseActionEnd("CmdDim");
+                                        }
+                                    }
+                                    else if (this.Document != null)
+                                    {
+                                        this.Document.RaiseActionError("CmdDim");
+                                    }
+                                }
+                                return flag;
+                            }
+                            if (!(obj2 is vdArc))
+                            {
+                                break;
+                            }
+                            // Arc segments are measured as the straight chord between their end
+                            // points.
+                            point2 = ((vdArc)obj2).getStartPoint();
+                            point3 = ((vdArc)obj2).getEndPoint();
+                            point2 = this.Document.World2UserMatrix.Transform(point2);
+                            point3 = this.Document.World2UserMatrix.Transform(point3);
+                        }
+                    }
+                }
+                if (this.IsObjectUser(Position))
+                {
+                    if ((Type != VdConstDimType.dim_Diameter) && (Type != VdConstDimType.dim_Radial))
+                    {
+                        Prompt("Position:");
+                        if (AutoRotated)
+                        {
+                            // Vertical end points force a rotation of π/2 and horizontal ones
+                            // force 0, and either turns auto-rotation off. When both points
+                            // coincide, the second test wins and gives 0.
+                            if (point2.x == point3.x)
+                            {
+                                Rotation = 1.5707963267948;
+                                AutoRotated = false;
+                            }
+                            if (point2.y == point3.y)
+                            {
+                                Rotation = 0.0;
+                                AutoRotated = false;
+                            }
+                        }
+                        // The preview action lets the user place the dimension line. Radial and
+                        // diameter types skip it and place their text later.
+                        action = new ActionDimension(Type, point2, point3, point8, Rotation, this.Document.ActiveLayOut, AutoRotated);
+                        Document.ActionAdd(action);
+                        StatusCode code4 = Document.ActionWaitToFinish(action, true);
+                        this.Prompt(null);
+                        if (code4 != StatusCode.Success)
+                        {
+                            break;
+                        }
+                        point4 = action.Value as gPoint;
+                        // This is the rotation the preview ended with. It is used only if
+                        // AutoRotated is still true.
+                        num2 = ((vdDimension)action.Entity).Rotation;
+                    }
+                }
+                else if ((Type != VdConstDimType.dim_Diameter) && (Type != VdConstDimType.dim_Radial))
+                {
+                    // A supplied Position is used as the line position, except for radial and
+                    // diameter types, which keep the point on the curve.
+                    point4 = Position as gPoint;
+                }
+                entity = new vdDimension();
+                entity.SetUnRegisterDocument(Document);
+                // Undo recording is off while defaults and properties are set on the new entity,
+                // and it is turned back on before the undo group starts.
+                Document.UndoHistory.PushEnable(false);
+                entity.InitializeProperties();
+                entity.setDocumentDefaults();
+                entity.dimType = Type;
+                entity.DefPoint1 = point2;
+                if (point3 != null)
+                {
+                    entity.DefPoint2 = point3;
+                }
+                if (point8 != null)
+                {
+                    entity.DefPoint3 = point8;
+                }
+                if (entity.dimType == VdConstDimType.dim_Angular)
+                {
+                    entity.DefPoint1 = point2;
+                    entity.DefPoint3 = point3;
+                    entity.DefPoint4 = point8;
+                    // For angular dimensions a Rotation of exactly 1.0 is used as a flag for the
+                    // Length angular type, not as an angle.
+                    if (Rotation == 1.0)
+                    {
+                        entity.AngularType = VdConstDimAngularType.Length;
+                    }
+                }
+                if (!AutoRotated)
+                {
+                    entity.Rotation = Rotation;
+                }
+                else
+                {
+                    entity.Rotation = num2;
+                }
+                if (point4 != null)
+                {
+                    entity.LinePosition = point4;
+                }
+                entity.Update();
+                entity.Transformby(matrix2);
+                // HorizontalRotation is the angle of the entity's ECS X axis as seen in user
+                // space. It is measured from ECS (0,0) to (1,0), both taken to user space.
+                gPoint point10 = this.Document.World2UserMatrix.Transform(entity.ECSMatrix.Transform(new gPoint(0.0, 0.0)));
+                gPoint point11 = this.Document.World2UserMatrix.Transform(entity.ECSMatrix.Transform(new gPoint(1.0, 0.0)));
+                entity.HorizontalRotation = point10.GetAngle(point11);
+                // This second Update picks up the transform and HorizontalRotation.
+                entity.Update();
+                Document.UndoHistory.PopEnable();
+                // This opens the undo group that is closed after the entity is added and
+                // referenced.
+                Document.UndoHistory.StoreUndoGroup(true, "CmdDim");
+                if ((entity.dimType == VdConstDimType.dim_Diameter) || (entity.dimType == VdConstDimType.dim_Radial))
+                {
+                    this.Prompt("Location:");
+                    // Grip 0 of the new dimension is dragged, starting from its text position in
+                    // user space, so the user can place the text.
+                    vdSelection entities = new vdSelection("test");
+                    entities.AddItem((vdFigure)entity, false, vdSelection.AddItemCheck.Nochecking);
+                    vdArray<Int32Array> points2 = new vdArray<Int32Array>();
+                    Int32Array array = new Int32Array();
+                    array.AddItem(0);
+                    points2.AddItem(array);
+                    gPoint point12 = entity.TextPosition;
+                    point12 = this.Document.World2UserMatrix.Transform(point12);
+                    CmdMoveGripPoints move2 = new CmdMoveGripPoints(point12, this.Document.ActiveLayOut, entities, points2);
+                    this.Document.ActionAdd(move2);
+                    StatusCode code5 = this.Document.ActionWaitToFinish(move2, true);
+                    this.Prompt(null);
+                    if (code5 != StatusCode.Success)
+                    {
+                        break;
+                    }
+                }
+                // The entity joins the layout only after every prompt has been accepted.
+                this.Document.ActionLayout.Entities.AddItem(entity);
+                if ((Type == VdConstDimType.dim_Diameter) || (Type == VdConstDimType.dim_Radial))
+                {
+                    // Only figures supplied by the caller or picked by the user become
+                    // ReferenceObj. Figures built from point lists never do.
+                    if (flag3)
+                    {
+                        entity.ReferenceObj = figure;
+                    }
+                }
+                else if (((Type == VdConstDimType.dim_Aligned) || (Type == VdConstDimType.dim_Horizontal)) && (figure is vdLine))
+                {
+                    if (flag3)
+                    {
+                        entity.ReferenceObj = figure;
+                    }
+                }
+                else if ((Type == VdConstDimType.dim_Angular) && (figure is vdArc))
+                {
+                    if (flag3)
+                    {
+                        entity.ReferenceObj = figure;
+                    }
+                }
+                else if ((figure is vdPolyline) && flag3)
+                {
+                    entity.ReferenceObj = figure;
+                    entity.param1 = num;
+                }
+                Document.UndoHistory.StoreUndoGroup(false, "CmdDim");
+                Document.ActionDrawFigure(entity);
+                flag = true;
+            } while (false);
+            // The saved matrix is restored with undo recording off, so the restore is not
+            // undoable.
+            Document.UndoHistory.PushEnable(false);
+            Document.World2UserMatrix = matrix;
+            Document.UndoHistory.PopEnable();
+            if (flag)
+            {
+                if (Document != null)
+                {
+                    Document.RaiseActionEnd("CmdDim");
+                }
+            }
+            else if (Document != null)
+            {
+                Document.RaiseActionError("CmdDim");
+            }
+            return flag;
+        }
+
+        /// <summary>
+        /// Starts an interactive single-point command on doc.
+        /// </summary>
+        public static void PointEx(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.CmdPoint(null);
+        }
+
+        /// <summary>
+        /// Adds a vdPoint and returns true. A null point or IsObjectUser point asks the user for
+        /// one. A cancelled start returns false with no event, and a failed pick returns false
+        /// after RaiseActionError.
+        /// </summary>
+        public bool CmdPoint(object point)
+        {
+            if ((this.Document != null) && this.Document.RaiseActionStart("CmdPoint"))
+            {
+                return false;
+            }
+            gPoint point2;
+            if (this.IsObjectUser(point))
+            {
+                this.Prompt("Point:");
+                StatusCode userPoint = this.Document.ActionUtility.getUserPoint(out point2);
+                this.Prompt(null);
+                if (userPoint != StatusCode.Success)
+                {
+                    if (this.Document != null)
+                    {
+                        this.Document.RaiseActionError("CmdPoint");
+                    }
+                    return false;
+                }
+            }
+            else
+            {
+                // A non-gPoint argument becomes null here.
+                point2 = point as gPoint;
+            }
+            vdPoint entity = new vdPoint();
+            entity.SetUnRegisterDocument(this.Document);
+            this.Document.UndoHistory.PushEnable(false);
+            entity.InitializeProperties();
+            entity.setDocumentDefaults();
+            entity.InsertionPoint = point2;
+            // The point is taken as user-space and stored in world space.
+            entity.Transformby(this.Document.User2WorldMatrix);
+            this.Document.UndoHistory.PopEnable();
+            this.Document.ActionLayout.Entities.AddItem(entity);
+            this.Document.ActionDrawFigure(entity);
+            if (this.Document != null)
+            {
+                this.Document.RaiseActionEnd("CmdPoint");
+            }
+            return true;
+        }
+
+        /// <summary>
+        /// Each View3D_ method below runs View3D on a new command action for doc, with its own
+        /// keyword.
+        /// </summary>
+        public static void View3D_Render(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("RENDER");
+        }
+
+        public static void View3D_RenderOn(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("RENDERON");
+        }
+
+        public static void View3D_Shade(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("SHADE");
+        }
+
+        public static void View3D_ShadeOn(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("SHADEON");
+        }
+
+        public static void View3D_Hide(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("HIDE");
+        }
+
+        public static void View3D_Wire(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("WIRE");
+        }
+
+        public static void View3D_Wire2d(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("WIRE2D");
+        }
+
+        public static void View3D_Vrot(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VROT");
+        }
+
+        public static void View3D_VCrot(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VCROT");
+        }
+
+        public static void View3D_VWorld(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VWORLD");
+        }
+
+        public static void View3D_VBottom(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VBOTTOM");
+        }
+
+        public static void View3D_VTop(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VTOP");
+        }
+
+        public static void View3D_VBack(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VBACK");
+        }
+
+        public static void View3D_VFront(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VFRONT");
+        }
+
+        public static void View3D_VLeft(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VLEFT");
+        }
+
+        public static void View3D_VRight(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VRIGHT");
+        }
+
+        public static void View3D_VINE(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VINE");
+        }
+
+        public static void View3D_VINW(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VINW");
+        }
+
+        public static void View3D_VISE(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VISE");
+        }
+
+        public static void View3D_VISW(vdDocument doc)
+        {
+            vdCommandAction action = new vdCommandAction(doc);
+            action.View3D("VISW");
+        }
+    }
+}

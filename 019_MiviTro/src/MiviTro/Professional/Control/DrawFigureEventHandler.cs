@@ -1,0 +1,11 @@
+using System.Runtime.InteropServices;
+using MiviTro.Render;
+
+namespace MiviTro.Professional.Control
+{
+	/// <summary>
+	/// Represents a method that handle drawing figure events.
+	/// </summary>
+	[ComVisible(false)]
+	public delegate void DrawFigureEventHandler(object sender, vdRender render, ref bool cancel);
+}

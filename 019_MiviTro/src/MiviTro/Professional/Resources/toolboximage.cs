@@ -1,0 +1,14 @@
+namespace MiviTro.Professional.Resources
+{
+		
+
+		/// <summary>
+		/// Holds no members.
+		/// </summary>
+		public class toolboximage
+    {
+		public toolboximage()
+		{
+		}
+    }
+}

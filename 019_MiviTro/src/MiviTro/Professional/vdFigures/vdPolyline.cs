@@ -1,0 +1,5351 @@
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Drawing.Design;
+using System.Runtime.InteropServices;
+using System.Windows.Forms;
+using MiviTro.DrawElements;
+using MiviTro.Generics;
+using MiviTro.Geometry;
+using MiviTro.Geometry.GpcWrapper;
+using MiviTro.Geometry.Offset;
+using MiviTro.Professional.Constants;
+using MiviTro.Professional.Exceptions;
+using MiviTro.Professional.PropertyList;
+using MiviTro.Professional.vdCollections;
+using MiviTro.Professional.vdObjects;
+using MiviTro.Professional.vdPrimaries;
+using MiviTro.Render;
+using MiviTro.Serialize;
+
+namespace MiviTro.Professional.vdFigures
+{
+	[ComVisible(true)]
+	[ClassInterface(ClassInterfaceType.None)]
+	[ComDefaultInterface(typeof(IvdPolyline))]
+	[Guid("692C99D9-36E2-43B5-A8A6-83582C3140A4")]
+	public class vdPolyline : vdCurve, IvdHatchFigure, IvdPolyline, IvdCurve, IvdFigure, IvdPrimary, IvdObject, IvdBaseObject, IBaseObject, IvdFillet
+	{
+		[ComVisible(true)]
+		public enum CombineMode
+		{
+			Exclude,
+			Intersect,
+			Xor,
+			Union
+		}
+
+		[TypeConverter(typeof(EnumTypeConverter))]
+		[Editor(typeof(FlagEnumUIEditor), typeof(UITypeEditor))]
+		[ComVisible(true)]
+		public enum PLineDrawFlags
+		{
+			Default,
+			SolidWidths,
+			WireWidths
+		}
+
+		private struct FilletParams
+		{
+			internal vdCurve curve1;
+
+			internal vdCurve curve2;
+
+			internal gPoint ptOnCurve1;
+
+			internal gPoint ptOnCurve2;
+		}
+
+		[IgnoreFromObjectWalker]
+		private vdHatchProperties mHatchProperties = null;
+
+		private Vertexes mVertexes;
+
+		private VdConstSplineFlag mSplineFlag = VdConstSplineFlag.SFlagSTANDARD;
+
+		private VdConstPlineFlag mFlag = VdConstPlineFlag.PlFlagOPEN;
+
+		private DoubleArray mKnots = null;
+
+		private DoubleArray mWeights = null;
+
+		private Vector mStartTangent = null;
+
+		private Vector mEndTangent = null;
+
+		private DoubleArray mWidths = null;
+
+		[IgnoreFromObjectWalker]
+		private vdEntities mEntities = null;
+
+		private PLineDrawFlags mPLineDrawFlag = PLineDrawFlags.Default;
+
+		[GlobalizedCategory("Misc")]
+		[GlobalizedDisplayName("PLineDrawFlag")]
+		[GlobalizedDescription(" Get/Set a value that represents how polyline widths are drawn.")]
+		[ScriptSerialize(PLineDrawFlags.Default)]
+		public PLineDrawFlags PLineDrawFlag
+		{
+			get
+			{
+				PLineDrawFlags pLineDrawFlag = mPLineDrawFlag;
+				if (pLineDrawFlag == PLineDrawFlags.Default)
+				{
+					if (Document != null)
+					{
+						pLineDrawFlag = Document.PLineDrawFlag;
+					}
+					if (pLineDrawFlag == PLineDrawFlags.Default)
+					{
+						pLineDrawFlag = PLineDrawFlags.SolidWidths;
+					}
+				}
+				return pLineDrawFlag;
+			}
+			set
+			{
+				if (mPLineDrawFlag != value && RaiseOnBeforeModify("PLineDrawFlag", NewValue: value))
+				{
+					mPLineDrawFlag = value;
+					RaiseOnAfterModify("PLineDrawFlag");
+				}
+			}
+		}
+
+		public vdPolyline(vdDocument doc)
+			: this()
+		{
+			SetUnRegisterDocument(doc);
+			setDocumentDefaults();
+		}
+
+		public vdPolyline(vdDocument doc, Vertexes vertexlist)
+			: this(doc)
+		{
+			VertexList = vertexlist;
+		}
+
+		public vdPolyline(vdDocument doc, gPoints vertexlist)
+			: this(doc)
+		{
+			VertexList = new Vertexes(vertexlist);
+		}
+
+		public vdPolyline()
+		{
+			if (mHatchProperties != null)
+			{
+				mHatchProperties.InternalSetOwner(this);
+			}
+		}
+
+		public override Box BoundingBox
+		{
+			get
+			{
+				if (mBoundBox.IsEmpty)
+				{
+					lock (this)
+					{
+						if (mBoundBox.IsEmpty)
+						{
+							if (AddWidthsToBox(mBoundBox))
+							{
+								return mBoundBox;
+							}
+							mSamplePoints = GetSamplePointsThis(0, 0.0);
+							foreach (gPoint samplePoint in mSamplePoints)
+							{
+								mBoundBox.AddPoint(ECSMatrix.Transform(samplePoint));
+							}
+							if (Thickness != 0.0)
+							{
+								foreach (gPoint samplePoint2 in mSamplePoints)
+								{
+									mBoundBox.AddPoint(ECSMatrix.Transform(new gPoint(samplePoint2.x, samplePoint2.y, samplePoint2.z + Thickness)));
+								}
+							}
+							mBoundBox.AddWidth(Math.Max(PenWidth, CurrentLinetypeHeight()) / 2.0);
+							mSamplePoints = null;
+						}
+						return mBoundBox;
+					}
+				}
+				return mBoundBox;
+			}
+		}
+
+		[Editor(typeof(gPointsTypeEditor), typeof(UITypeEditor))]
+		[GlobalizedCategory("Geometry")]
+		[GlobalizedDisplayName("VertexList")]
+		[GlobalizedDescription("Get/Set the vertex list of the vdPolyline object.")]
+		[ScriptSerialize]
+		public Vertexes VertexList
+		{
+			get
+			{
+				if (mVertexes == null)
+				{
+					mVertexes = new Vertexes();
+				}
+				return mVertexes;
+			}
+			set
+			{
+				if (RaiseOnBeforeModify("VertexList", value))
+				{
+					AddHistory("VertexList", value);
+					mVertexes = (Vertexes)value.Clone();
+					RaiseOnAfterModify("VertexList");
+				}
+			}
+		}
+
+		[Editor(typeof(vdPickVectorDialog), typeof(UITypeEditor))]
+		[GlobalizedCategory("Geometry")]
+		[GlobalizedDisplayName("StartTangent")]
+		[GlobalizedDescription("Get/Set the start Tangent of the vdPolyline object used when SPlineFlagis SFlagFITTING.")]
+		[ScriptSerialize]
+		public Vector StartTangent
+		{
+			get
+			{
+				return mStartTangent;
+			}
+			set
+			{
+				if ((object)StartTangent != (object)null && StartTangent.Equals(value))
+				{
+					return;
+				}
+				if (RaiseOnBeforeModify("StartTangent", value))
+				{
+					AddHistory("StartTangent", value);
+					if ((object)value == (object)null)
+					{
+						mStartTangent = null;
+					}
+					else
+					{
+						mStartTangent = (Vector)value.Clone();
+					}
+					RaiseOnAfterModify("StartTangent");
+				}
+			}
+		}
+
+		[Editor(typeof(vdPickVectorDialog), typeof(UITypeEditor))]
+		[GlobalizedCategory("Geometry")]
+		[GlobalizedDisplayName("EndTangent")]
+		[GlobalizedDescription("Get/Set the end Tangent of the vdPolyline object used when SPlineFlag is SFlagFITTING.")]
+		[ScriptSerialize]
+		public Vector EndTangent
+		{
+			get
+			{
+				return mEndTangent;
+			}
+			set
+			{
+				if ((object)EndTangent != (object)null && EndTangent.Equals(value))
+				{
+					return;
+				}
+				if (RaiseOnBeforeModify("EndTangent", value))
+				{
+					AddHistory("EndTangent", value);
+					if ((object)value == (object)null)
+					{
+						mEndTangent = null;
+					}
+					else
+					{
+						mEndTangent = (Vector)value.Clone();
+					}
+					RaiseOnAfterModify("EndTangent");
+				}
+			}
+		}
+
+		[GlobalizedCategory("Geometry")]
+		[GlobalizedDisplayName("Knots")]
+		[GlobalizedDescription("Get/Set the Knots of the vdPolyline object used when SPlineFlag is not SFlagSTANDARD.")]
+		[ScriptSerialize]
+		public DoubleArray Knots
+		{
+			get
+			{
+				if (mKnots == null)
+				{
+					mKnots = new DoubleArray();
+				}
+				return mKnots;
+			}
+			set
+			{
+				if (RaiseOnBeforeModify("Knots", value))
+				{
+					AddHistory("Knots", value);
+					if (value == null)
+					{
+						mKnots = null;
+					}
+					else
+					{
+						mKnots = (DoubleArray)value.Clone();
+					}
+					RaiseOnAfterModify("Knots");
+				}
+			}
+		}
+
+		[GlobalizedCategory("Geometry")]
+		[GlobalizedDisplayName("Weights")]
+		[GlobalizedDescription("Get/Set the weights of the vdPolyline object used when SPlineFlag is not SFlagSTANDARD.")]
+		[ScriptSerialize]
+		public DoubleArray Weights
+		{
+			get
+			{
+				if (mWeights == null)
+				{
+					mWeights = new DoubleArray();
+				}
+				return mWeights;
+			}
+			set
+			{
+				if (RaiseOnBeforeModify("Weights", value))
+				{
+					AddHistory("Weights", value);
+					if (value == null)
+					{
+						mWeights = null;
+					}
+					else
+					{
+						mWeights = (DoubleArray)value.Clone();
+					}
+					RaiseOnAfterModify("Weights");
+				}
+			}
+		}
+
+		[Browsable(false)]
+		[GlobalizedCategory("Geometry")]
+		[GlobalizedDisplayName("Widths")]
+		[GlobalizedDescription("Get/Set the Widths of the vdPolyline object used when SPlineFlag is not SFlagSTANDARD.")]
+		[ScriptSerialize]
+		public DoubleArray Widths
+		{
+			get
+			{
+				if (mWidths == null)
+				{
+					mWidths = new DoubleArray();
+				}
+				return mWidths;
+			}
+			set
+			{
+				if (RaiseOnBeforeModify("Widths", value))
+				{
+					AddHistory("Widths", value);
+					if (value == null)
+					{
+						mWidths = new DoubleArray();
+					}
+					else
+					{
+						mWidths = (DoubleArray)value.Clone();
+					}
+					RaiseOnAfterModify("Widths");
+				}
+			}
+		}
+
+		public bool HasWidths()
+		{
+			if (SPlineFlag != 0)
+			{
+				return false;
+			}
+			if (Widths.Count != VertexList.Count * 2)
+			{
+				return false;
+			}
+			for (int i = 0; i < Widths.Count; i++)
+			{
+				if (Widths[i] > 0.0)
+				{
+					return true;
+				}
+			}
+			return false;
+		}
+
+		internal double constantwidth()
+		{
+			if (!HasWidths() || Widths.Count == 0)
+			{
+				return PenWidth;
+			}
+			double result = Widths[0];
+			for (int i = 0; i < Widths.Count; i++)
+			{
+				if (!Globals.AreEqualLength(Widths[i], result))
+				{
+					return 0.0;
+				}
+			}
+			return result;
+		}
+
+		public void setWidthsAt(int index, double StartWidth, double EndWidth)
+		{
+			if (index < 0 || index >= VertexList.Count)
+			{
+				return;
+			}
+			if (mWidths == null)
+			{
+				mWidths = new DoubleArray();
+			}
+			mWidths.Resize(VertexList.Count * 2, preserve: true, -1.0);
+			mWidths[(index + 1) * 2 - 2] = StartWidth;
+			mWidths[(index + 1) * 2 - 1] = EndWidth;
+		}
+
+		public void setStartWidthAt(int index, double StartWidth)
+		{
+			if (index < 0 || index >= VertexList.Count)
+			{
+				return;
+			}
+			if (mWidths == null)
+			{
+				mWidths = new DoubleArray();
+			}
+			mWidths.Resize(VertexList.Count * 2, preserve: true, -1.0);
+			mWidths[(index + 1) * 2 - 2] = StartWidth;
+		}
+
+		public void setEndWidthAt(int index, double EndWidth)
+		{
+			if (index < 0 || index >= VertexList.Count)
+			{
+				return;
+			}
+			if (mWidths == null)
+			{
+				mWidths = new DoubleArray();
+			}
+			mWidths.Resize(VertexList.Count * 2, preserve: true, -1.0);
+			mWidths[(index + 1) * 2 - 1] = EndWidth;
+		}
+
+		private bool AddWidthsToBox(Box box)
+		{
+			if (!HasWidths())
+			{
+				return false;
+			}
+			int curveResolution = 500;
+			double pixelSize = 0.0;
+			if (Document != null)
+			{
+				curveResolution = Document.ActiveLayOut.CurveResolution;
+				pixelSize = Document.ActivePureDrawEntities.CurveResPixelSize;
+			}
+			Vertexes vertexes = new Vertexes(VertexList);
+			ECSMatrix.GetInvertion().Transform(vertexes);
+			foreach (gPoints item in OffsetStatic.getPolyWidth(vertexes, Flag == VdConstPlineFlag.PlFlagCLOSE, PenWidth, Widths, curveResolution, pixelSize, out vdArray<int> _))
+			{
+				foreach (gPoint item2 in item)
+				{
+					box.AddPoint(ECSMatrix.Transform(item2));
+					if (Thickness != 0.0)
+					{
+						box.AddPoint(ECSMatrix.Transform(item2.x, item2.y, item2.z + Thickness));
+					}
+				}
+			}
+			return true;
+		}
+
+		[GlobalizedCategory("Geometry")]
+		[GlobalizedDisplayName("SPlineFlag")]
+		[GlobalizedDescription("Get/Set the Spline flag of the vdPolyline object representing which type of Spline will be used.")]
+		[ScriptSerialize(VdConstSplineFlag.SFlagSTANDARD)]
+		public virtual VdConstSplineFlag SPlineFlag
+		{
+			get
+			{
+				if (VertexList.Count < 2)
+				{
+					return VdConstSplineFlag.SFlagSTANDARD;
+				}
+				return mSplineFlag;
+			}
+			set
+			{
+				if (!mSplineFlag.Equals(value) && RaiseOnBeforeModify("SPlineFlag", value))
+				{
+					AddHistory("SPlineFlag", value);
+					mSplineFlag = value;
+					RaiseOnAfterModify("SPlineFlag");
+				}
+			}
+		}
+
+		[GlobalizedCategory("Geometry")]
+		[GlobalizedDisplayName("Flag")]
+		[GlobalizedDescription("Get/Set a flag indicating if the polyline is closed or open.")]
+		[ScriptSerialize(VdConstPlineFlag.PlFlagOPEN)]
+		public VdConstPlineFlag Flag
+		{
+			get
+			{
+				return mFlag;
+			}
+			set
+			{
+				if (!Flag.Equals(value) && RaiseOnBeforeModify("Flag", value))
+				{
+					AddHistory("Flag", value);
+					mFlag = value;
+					RaiseOnAfterModify("Flag");
+				}
+			}
+		}
+
+		public bool IsClockwise()
+		{
+			return Area(CheckSelfIntersect: false) > 0.0;
+		}
+
+		[GlobalizedDisplayName("HatchProperties")]
+		[GlobalizedDescription("Get/Set the hatch properties of the vdPolyline object.")]
+		[ScriptSerialize]
+		public vdHatchProperties HatchProperties
+		{
+			get
+			{
+				return mHatchProperties;
+			}
+			set
+			{
+				if (RaiseOnBeforeModify("HatchProperties", value))
+				{
+					AddHistory("HatchProperties", value);
+					if (value != null)
+					{
+						if (mHatchProperties == null)
+						{
+							mHatchProperties = new vdHatchProperties();
+						}
+						mHatchProperties.SetDocument(Document, !IsDocumentRegister);
+						mHatchProperties.InternalSetOwner(null);
+						mHatchProperties.InternalSetOwner(this);
+						mHatchProperties.CopyFrom(value);
+					}
+					else if (mHatchProperties != null)
+					{
+						mHatchProperties.FillMode = VdConstFill.VdFillModeNone;
+					}
+					RaiseOnAfterModify("HatchProperties");
+				}
+			}
+		}
+
+		public bool Union(vdFigure withFigure)
+		{
+			return UnionEx(withFigure, false);
+		}
+
+		public bool UnionEx(vdCurves curves, bool useSamplePoints)
+		{
+			if (curves == null)
+			{
+				return false;
+			}
+			curves.RemoveItem(this);
+			if (curves.Count == 0)
+			{
+				return false;
+			}
+			int num = 0;
+			bool flag;
+			do
+			{
+				vdCurves vdCurves2 = new vdCurves();
+				flag = false;
+				for (int i = 0; i < curves.Count; i++)
+				{
+					if (!UnionEx((vdFigure)curves[i], useSamplePoints))
+					{
+						vdCurves2.AddItem(curves[i]);
+						continue;
+					}
+					flag = true;
+					num++;
+				}
+				curves = vdCurves2;
+			}
+			while (flag);
+			return num > 0;
+		}
+
+		public bool UnionEx(vdSelection set, bool useSamplePoints)
+		{
+			if (set == null)
+			{
+				return false;
+			}
+			vdCurves vdCurves2 = new vdCurves();
+			foreach (vdCurve item in (IEnumerable)set)
+			{
+				if ((object)item != null)
+				{
+					vdCurves2.AddItem(item);
+				}
+			}
+			return UnionEx(vdCurves2, useSamplePoints);
+		}
+
+		/// <summary>
+		/// Merges a single closed figure into this polyline in place. Both shapes are cloned or
+		/// converted to polylines, so the argument is never modified, and this polyline changes
+		/// only when a result is produced. Returns false for non-2D input, open curves or when the
+		/// shapes do not overlap in a usable way.
+		/// </summary>
+		public bool UnionEx(vdFigure withFigure, bool useSamplePoints)
+		{
+			if (withFigure == null)
+			{
+				return false;
+			}
+			vdPolyline vdPolyline2 = null;
+			gPoints gPoints2;
+			vdPolyline vdPolyline3;
+			if (withFigure is vdPolyline)
+			{
+				vdPolyline3 = (vdPolyline)withFigure.Clone(Document);
+			}
+			else if (withFigure is vdRect)
+			{
+				vdPolyline3 = ((vdRect)(object)withFigure).AsPolyline();
+			}
+			else if (withFigure is vdCircle)
+			{
+				vdPolyline3 = ((vdCircle)(object)withFigure).AsPolyline();
+			}
+			else if (withFigure is vdCurve)
+			{
+				vdCurve vdCurve2 = withFigure as vdCurve;
+				gPoints samplePoints = vdCurve2.GetSamplePoints(0, 0.0);
+				vdCurve2.ECSMatrix.Transform(samplePoints);
+				if (!samplePoints.IsClosed())
+				{
+					return false;
+				}
+				vdPolyline3 = new vdPolyline();
+				vdPolyline3.SetUnRegisterDocument(Document);
+				vdPolyline3.setDocumentDefaults();
+				vdPolyline3.VertexList = new Vertexes(samplePoints);
+			}
+			else
+			{
+				vdPolyline3 = null;
+			}
+			if (vdPolyline3 == null)
+			{
+				return false;
+			}
+			// The region operations below work on planar bulge geometry, so any non-planar operand
+			// ends the union.
+			if (!Is2D() || !vdPolyline3.Is2D())
+			{
+				return false;
+			}
+			vdPolyline vdPolyline4 = (vdPolyline)Clone(Document);
+			// Spline polylines are replaced by their sampled outline in world coordinates, with a
+			// default extrusion so the straight vertices are used as they are.
+			if (vdPolyline4.SPlineFlag != 0)
+			{
+				gPoints2 = vdPolyline4.GetSamplePoints(0, 0.0);
+				vdPolyline4.ECSMatrix.Transform(gPoints2);
+				vdPolyline4.VertexList = new Vertexes(gPoints2);
+				vdPolyline4.VertexList.RemoveInLinePoints();
+				vdPolyline4.ExtrusionVector = new Vector();
+			}
+			if (vdPolyline3.SPlineFlag != 0)
+			{
+				gPoints2 = vdPolyline3.GetSamplePoints(0, 0.0);
+				vdPolyline3.ECSMatrix.Transform(gPoints2);
+				vdPolyline3.VertexList = new Vertexes(gPoints2);
+				vdPolyline3.VertexList.RemoveInLinePoints();
+				vdPolyline3.ExtrusionVector = new Vector();
+			}
+			// Both operands are forced closed so area and intersection work treats them as regions
+			// even when the last vertex does not repeat the first.
+			vdPolyline4.Flag = VdConstPlineFlag.PlFlagCLOSE;
+			vdPolyline3.Flag = VdConstPlineFlag.PlFlagCLOSE;
+			double num = Math.Max(1E-06, Globals.DefaultPointEquality);
+			vdPolyline4.VertexList.RemoveEqualPoints(num);
+			if (vdPolyline4.VertexList.IsClosed(num))
+			{
+				// After removing duplicates, a repeated closing vertex would otherwise carry a
+				// bulge for a zero-length segment back to the start.
+				vdPolyline4.VertexList.Last().Bulge = 0.0;
+			}
+			vdPolyline3.VertexList.RemoveEqualPoints(num);
+			if (vdPolyline3.VertexList.IsClosed(num))
+			{
+				vdPolyline3.VertexList.Last().Bulge = 0.0;
+			}
+			vdPolyline4.Update();
+			vdPolyline3.Update();
+			// An empty current shape means the other shape becomes the result outright.
+			if (vdPolyline4.VertexList.Count == 0)
+			{
+				MatchProperties(vdPolyline3, Document);
+				return true;
+			}
+			if (vdPolyline3.VertexList.Count == 0)
+			{
+				return false;
+			}
+			double num2 = vdPolyline4.Area(CheckSelfIntersect: false);
+			double num3 = vdPolyline3.Area(CheckSelfIntersect: false);
+			// Both operands are brought to the same orientation (positive area) so that the later
+			// splitting and rejoining of their boundaries walk in matching directions.
+			if (num2 < 0.0)
+			{
+				vdPolyline4.Reverse();
+			}
+			if (num3 < 0.0)
+			{
+				vdPolyline3.Reverse();
+			}
+			if (useSamplePoints)
+			{
+				if (!vdPolyline4.Union2(vdPolyline3))
+				{
+					return false;
+				}
+				VertexList = vdPolyline4.VertexList;
+				VertexList.RemoveEqualPoints();
+				VertexList.RemoveInLinePoints();
+				Update();
+				return VertexList.Count != 0;
+			}
+			// With the advanced algorithm enabled, the union is done in this polyline's ECS by the
+			// combine routine and only a single resulting contour is accepted; multiple pieces
+			// mean the shapes did not merge into one outline.
+			if ((PlineOperations.UseAdvancedAlgorithm & PlineOperations.AdvancedAlgorithm.UseUnion) != 0)
+			{
+				Matrix matrix = vdPolyline4.ECSMatrix;
+				Matrix invertion = matrix.GetInvertion();
+				vdPolyline4.Transformby(invertion);
+				vdPolyline3.Transformby(invertion);
+				vdArray<Vertexes> lines = null;
+				vdArray<Vertexes> vdArray = PlineOperations.Combine(vdPolyline4.VertexList, vdPolyline3.VertexList, ClippingOperation.Union, Globals.DefaultPointEquality, out lines);
+				if (vdArray == null || vdArray.Count != 1)
+				{
+					return false;
+				}
+				matrix.Transform(vdArray[0]);
+				VertexList = vdArray[0];
+				Update();
+				return VertexList.Count != 0;
+			}
+			gPoints gPoints3 = new gPoints();
+			if (!vdPolyline4.IntersectWith(vdPolyline3, VdConstInters.VdIntOnBothOperands, gPoints3))
+			{
+				return false;
+			}
+			gPoints3.RemoveEqualPoints();
+			if (gPoints3.Count < 1)
+			{
+				return false;
+			}
+			gPoints3.shortAscendingX();
+			gPoints3.RemoveEqualPoints();
+			// When three or more intersection points are collinear, they collapse to the two
+			// outermost points, so the boundaries are split at only two places.
+			if (gPoints3.Count > 2)
+			{
+				bool flag = true;
+				for (int i = 1; i < gPoints3.Count - 1; i++)
+				{
+					if (!Globals.AreEqualLength(Globals.distPointFromLine(gPoints3[i], gPoints3[0], gPoints3[gPoints3.Count - 1]), 0.0))
+					{
+						flag = false;
+						break;
+					}
+				}
+				if (flag)
+				{
+					gPoint gPoint3 = gPoints3[0];
+					gPoint gPoint4 = gPoints3[1];
+					double angle = gPoint3.GetAngle(gPoint4);
+					double num4 = gPoint3.Distance2D(gPoint4);
+					// Walks along the line from the first point and keeps the farthest point in
+					// the same direction; a point in another direction becomes the new anchor.
+					for (int j = 2; j < gPoints3.Count; j++)
+					{
+						gPoint gPoint5 = gPoints3[j];
+						double angle2 = gPoint3.GetAngle(gPoint5);
+						double num5 = gPoint3.Distance2D(gPoint5);
+						if (Globals.AreEqualAngle(angle2, angle))
+						{
+							if (num5 > num4)
+							{
+								gPoint4 = gPoint5;
+								num4 = num5;
+							}
+						}
+						else
+						{
+							gPoint3 = gPoint5;
+							num4 = gPoint3.Distance2D(gPoint4);
+						}
+					}
+					gPoints3.RemoveAll();
+					gPoints3.Add(gPoint3);
+					gPoints3.Add(gPoint4);
+				}
+			}
+			// Starting this polyline at the first intersection makes distance along it increase
+			// from there, which the following sort relies on.
+			vdPolyline4.InsertPointAtParam(vdPolyline4.getParamAtPoint(gPoints3[0]));
+			vdPolyline4.SetStartVertex(gPoints3[0]);
+			vdPolyline4.Update();
+			double num6 = 0.0;
+			double num7 = 0.0;
+			// Orders the intersection points by distance along this polyline, so they are visited
+			// in traversal order.
+			for (int k = 0; k < gPoints3.Count; k++)
+			{
+				num6 = vdPolyline4.getDistAtPoint(gPoints3[k]);
+				for (int l = k + 1; l < gPoints3.Count; l++)
+				{
+					num7 = vdPolyline4.getDistAtPoint(gPoints3[l]);
+					if (num6 > num7)
+					{
+						gPoint gPoint6 = gPoints3[k];
+						gPoints3[k] = gPoints3[l];
+						gPoints3[l] = gPoint6;
+						num6 = num7;
+					}
+				}
+			}
+			gPoints3.RemoveEqualPoints();
+			if (gPoints3.Count < 1)
+			{
+				return false;
+			}
+			foreach (gPoint item in gPoints3)
+			{
+				vdPolyline4.InsertPointAtParam(vdPolyline4.getParamAtPoint(item));
+				vdPolyline3.InsertPointAtParam(vdPolyline3.getParamAtPoint(item));
+			}
+			vdPolyline4.VertexList.RemoveEqualPoints();
+			vdPolyline3.VertexList.RemoveEqualPoints();
+			vdPolyline4.SetStartVertex(gPoints3[0]);
+			vdPolyline3.SetStartVertex(gPoints3[0]);
+			// With a single touching point, the two outlines are simply concatenated through that
+			// point.
+			if (gPoints3.Count == 1)
+			{
+				Vertexes vertexes = new Vertexes();
+				vertexes.AddRange(vdPolyline4.VertexList);
+				Vertexes vertexes2 = new Vertexes();
+				vertexes2.AddRange(vdPolyline3.VertexList);
+				vertexes.AddRange(vertexes2);
+				VertexList = vertexes;
+				Update();
+				return VertexList.Count != 0;
+			}
+			Vertexes vertexes3 = new Vertexes();
+			Vertexes vertexes4 = new Vertexes();
+			Vertexes vertexes5 = new Vertexes();
+			Vertexes vertexes6 = new Vertexes();
+			bool flag2 = false;
+			// Splits this outline at the last intersection point into the part before it
+			// (vertexes3) and the part after it (vertexes4). The point itself is kept in both
+			// halves.
+			foreach (Vertex item2 in (IEnumerable)vdPolyline4.VertexList)
+			{
+				if (!flag2)
+				{
+					vertexes3.Add(item2.Clone() as Vertex);
+				}
+				else
+				{
+					vertexes4.Add(item2.Clone() as Vertex);
+				}
+				if (!flag2)
+				{
+					flag2 = gPoints3.Last().AreEqual(item2, Globals.DefaultPointEquality);
+					if (flag2)
+					{
+						vertexes4.Add(item2.Clone() as Vertex);
+					}
+				}
+			}
+			// Closing the second half back to the first vertex makes it end at the first
+			// intersection point.
+			vertexes4.Add(vdPolyline4.VertexList[0].Clone() as Vertex);
+			vertexes3.RemoveEqualPoints();
+			vertexes4.RemoveEqualPoints();
+			flag2 = false;
+			foreach (Vertex item3 in (IEnumerable)vdPolyline3.VertexList)
+			{
+				if (!flag2)
+				{
+					vertexes5.Add(item3.Clone() as Vertex);
+				}
+				else
+				{
+					vertexes6.Add(item3.Clone() as Vertex);
+				}
+				if (!flag2)
+				{
+					flag2 = gPoints3.Last().AreEqual(item3, Globals.DefaultPointEquality);
+					if (flag2)
+					{
+						vertexes6.Add(item3.Clone() as Vertex);
+					}
+				}
+			}
+			vertexes6.Add(vdPolyline3.VertexList[0].Clone() as Vertex);
+			vertexes5.RemoveEqualPoints();
+			vertexes6.RemoveEqualPoints();
+			vdPolyline vdPolyline5 = new vdPolyline
+			{
+				VertexList = vertexes3
+			};
+			vdPolyline vdPolyline6 = (vdPolyline)vdPolyline5.Clone(Document);
+			vdPolyline vdPolyline7 = new vdPolyline();
+			vdPolyline7.VertexList = vertexes4;
+			vdPolyline vdPolyline8 = (vdPolyline)vdPolyline7.Clone(Document);
+			vdPolyline vdPolyline9 = new vdPolyline();
+			vdPolyline9.VertexList = vertexes5;
+			vdPolyline vdPolyline10 = new vdPolyline();
+			vdPolyline10.VertexList = vertexes6;
+			// Each half of this outline is joined with each half of the other. The four candidates
+			// are compared and the one with the largest absolute area is taken as the union.
+			vdPolyline5.JoinEntity(vdPolyline9, Globals.DefaultPointEquality);
+			vdPolyline6.JoinEntity(vdPolyline10, Globals.DefaultPointEquality);
+			vdPolyline7.JoinEntity(vdPolyline9, Globals.DefaultPointEquality);
+			vdPolyline8.JoinEntity(vdPolyline10, Globals.DefaultPointEquality);
+			vdPolyline2 = vdPolyline5;
+			double num8 = Math.Abs(vdPolyline5.Area(CheckSelfIntersect: false));
+			double num9 = Math.Abs(vdPolyline6.Area(CheckSelfIntersect: false));
+			double num10 = Math.Abs(vdPolyline7.Area(CheckSelfIntersect: false));
+			double num11 = Math.Abs(vdPolyline8.Area(CheckSelfIntersect: false));
+			if (num9 > num8)
+			{
+				vdPolyline2 = vdPolyline6;
+				num8 = num9;
+			}
+			if (num10 > num8)
+			{
+				vdPolyline2 = vdPolyline7;
+				num8 = num10;
+			}
+			if (num11 > num8)
+			{
+				vdPolyline2 = vdPolyline8;
+				num8 = num11;
+			}
+			if (vdPolyline2.VertexList.Count == 0)
+			{
+				return false;
+			}
+			vdPolyline2.VertexList.RemoveInLinePoints();
+			VertexList = vdPolyline2.VertexList;
+			Update();
+			return VertexList.Count != 0;
+		}
+
+		/// <summary>
+		/// Union through the polygon clipper on sampled points. Contour edges shared by two
+		/// contours cancel out, and the result is accepted only when the remaining edges chain into
+		/// exactly one closed loop.
+		/// </summary>
+		private bool Union2(vdCurve curve)
+		{
+			if (curve == null)
+			{
+				return false;
+			}
+			gPoints gps2 = GetSamplePoints(0, 0.0);
+			ECSMatrix.Transform(gps2);
+			gPoints gps2_1 = curve.GetSamplePoints(0, 0.0);
+			curve.ECSMatrix.Transform(gps2_1);
+			if (!gps2.IsClosed())
+			{
+				return false;
+			}
+			if (!gps2_1.IsClosed())
+			{
+				return false;
+			}
+			gps2.RemoveEqualPoints();
+			gps2_1.RemoveEqualPoints();
+			vdArray<ClippingOperation> plOp = new vdArray<ClippingOperation>();
+			vdArray<gPoints> vdArray = new vdArray<gPoints>();
+			vdArray.AddItem(gps2);
+			vdArray.AddItem(gps2_1);
+			plOp.AddItem(ClippingOperation.Union);
+			plOp.AddItem(ClippingOperation.Union);
+			object countoursPolygonObject = PolygonClipper.getCountoursPolygonObject(vdArray, plOp);
+			if (countoursPolygonObject == null)
+			{
+				return false;
+			}
+			vdArray<gPoints> countours = PolygonClipper.getCountours(countoursPolygonObject, vdArray);
+			if (countours == null || countours.Count == 0)
+			{
+				return false;
+			}
+			linesegments linesegments = new linesegments();
+			gPoints gPoints4 = new gPoints();
+			foreach (gPoints item5 in countours)
+			{
+				foreach (gPoint item6 in item5)
+				{
+					gPoints4.Add(item6);
+				}
+			}
+			gPoints4.RemoveEqualPoints();
+			foreach (gPoints item5 in countours)
+			{
+				if (Globals.AreEqual(item5.Area(), 0.0, Globals.DefaultAreaEquality))
+				{
+					continue;
+				}
+				vdPolyline vdPolyline4 = new vdPolyline();
+				vdPolyline4.SetUnRegisterDocument(Document);
+				vdPolyline4.VertexList = new Vertexes(item5);
+				// Every contour vertex that lies on this contour becomes a vertex of it, so edges
+				// shared with a neighbouring contour have identical end points and can be matched.
+				foreach (gPoint item6 in gPoints4)
+				{
+					if (vdPolyline4.PointOnCurve(item6, IsInECS: false))
+					{
+						vdPolyline4.InsertPointAtParam(vdPolyline4.getParamAtPoint(item6));
+					}
+				}
+				vdPolyline4.Update();
+				gPoints samplePoints = vdPolyline4.GetSamplePoints(0, 0.0);
+				for (int num = 0; num < samplePoints.Count - 1; num++)
+				{
+					linesegment v = new linesegment(samplePoints[num], samplePoints[num + 1]);
+					// An edge met twice lies between two contours, so the second occurrence
+					// removes it; only outer edges survive.
+					int num4 = linesegments.contains(v, Globals.DefaultPointEquality);
+					if (num4 == -1)
+					{
+						linesegments.AddUnique(v, Globals.DefaultPointEquality);
+					}
+					else
+					{
+						linesegments.RemoveAt(num4);
+					}
+				}
+			}
+			vdArray<gPoints> joinCurves = linesegments.getJoinCurves(Globals.DefaultPointEquality);
+			// The result is used only if all surviving edges chain into a single closed loop with
+			// none left over.
+			if (joinCurves.Count == 1 && linesegments.Count == 0 && joinCurves[0].Count > 0 && joinCurves[0].IsClosed())
+			{
+				VertexList = new Vertexes(joinCurves[0]);
+				Update();
+				return true;
+			}
+			return false;
+		}
+
+		/// <summary>
+		/// Cuts a closed figure out of this closed polyline when their boundaries cross at exactly
+		/// two points. The given tolerance temporarily replaces the global linear and point
+		/// equalities and they are restored in finally, even on an exception.
+		/// </summary>
+		public bool SubtractSimple(vdCurve withFigure, double equality)
+		{
+			bool flag = false;
+			double defaultLinearEquality = Globals.DefaultLinearEquality;
+			double defaultPointEquality = Globals.DefaultPointEquality;
+			Globals.DefaultLinearEquality = equality;
+			Globals.DefaultPointEquality = equality;
+			try
+			{
+				if (withFigure == null || (Flag != VdConstPlineFlag.PlFlagCLOSE && !VertexList.IsClosed()))
+				{
+					return false;
+				}
+				vdPolyline vdPolyline2 = withFigure as vdPolyline;
+				if (vdPolyline2 == null)
+				{
+					if (withFigure is vdRect)
+					{
+						vdPolyline2 = ((vdRect)(object)withFigure).AsPolyline();
+					}
+					else if (withFigure is vdCircle)
+					{
+						vdPolyline2 = ((vdCircle)(object)withFigure).AsPolyline();
+					}
+					else if (withFigure is vdArc)
+					{
+						// An arc is accepted only if it crosses this polyline at least twice; it
+						// is then closed into a region by adding its chord.
+						gPoints gPoints3 = new gPoints();
+						if (!IntersectWith(withFigure, VdConstInters.VdIntOnBothOperands, gPoints3))
+						{
+							return false;
+						}
+						if (gPoints3.Count < 2)
+						{
+							return false;
+						}
+						vdPolyline2 = ((vdArc)(object)withFigure).AsPolyline();
+						vdPolyline2.VertexList.makeClosed();
+					}
+				}
+				else
+				{
+					vdPolyline2 = (vdPolyline)vdPolyline2.Clone(Document);
+				}
+				if (vdPolyline2 == null)
+				{
+					return false;
+				}
+				if (!Is2D() || !vdPolyline2.Is2D())
+				{
+					return false;
+				}
+				if (vdPolyline2.Flag != VdConstPlineFlag.PlFlagCLOSE && !vdPolyline2.VertexList.IsClosed())
+				{
+					return false;
+				}
+				vdPolyline vdPolyline3 = (vdPolyline)Clone(Document);
+				// Both shapes must lie in the same plane orientation, because the vertex lists are
+				// merged directly.
+				if (!vdPolyline3.ExtrusionVector.AreEqual(vdPolyline2.ExtrusionVector))
+				{
+					return false;
+				}
+				vdPolyline3.VertexList.RemoveEqualPoints();
+				vdPolyline2.VertexList.RemoveEqualPoints();
+				vdPolyline3.VertexList.RemoveInLinePoints();
+				vdPolyline2.VertexList.RemoveInLinePoints();
+				if (vdPolyline3.VertexList.Count == 0 || vdPolyline2.VertexList.Count == 0)
+				{
+					return false;
+				}
+				double num2 = vdPolyline3.Area(CheckSelfIntersect: false);
+				double num3 = vdPolyline2.Area(CheckSelfIntersect: false);
+				if (num2 < 0.0)
+				{
+					vdPolyline3.Reverse();
+				}
+				if (num3 < 0.0)
+				{
+					vdPolyline2.Reverse();
+				}
+				gPoints gPoints4 = new gPoints();
+				if (!vdPolyline3.IntersectWith(vdPolyline2, VdConstInters.VdIntOnBothOperands, gPoints4))
+				{
+					return false;
+				}
+				double num4 = 0.0;
+				double num5 = 0.0;
+				for (int i = 0; i < gPoints4.Count; i++)
+				{
+					num4 = vdPolyline3.getDistAtPoint(gPoints4[i]);
+					for (int j = i + 1; j < gPoints4.Count; j++)
+					{
+						num5 = vdPolyline3.getDistAtPoint(gPoints4[j]);
+						if (num4 > num5)
+						{
+							gPoint gPoint4 = gPoints4[i];
+							gPoints4[i] = gPoints4[j];
+							gPoints4[j] = gPoint4;
+							num4 = num5;
+						}
+					}
+				}
+				gPoints4.RemoveEqualPoints();
+				// The cut is defined by one entry and one exit point; any other count is rejected.
+				if (gPoints4.Count != 2)
+				{
+					return false;
+				}
+				gPoint gPoint5 = gPoints4[0];
+				gPoint gPoint6 = gPoints4.Last();
+				if (!vdPolyline3.InsertPointAtParam(vdPolyline3.getParamAtPoint(gPoint5)))
+				{
+					return false;
+				}
+				if (!vdPolyline3.InsertPointAtParam(vdPolyline3.getParamAtPoint(gPoint6)))
+				{
+					return false;
+				}
+				if (!vdPolyline2.InsertPointAtParam(vdPolyline2.getParamAtPoint(gPoint5)))
+				{
+					return false;
+				}
+				if (!vdPolyline2.InsertPointAtParam(vdPolyline2.getParamAtPoint(gPoint6)))
+				{
+					return false;
+				}
+				if (!vdPolyline3.SetStartVertex(gPoint5))
+				{
+					return false;
+				}
+				double paramAtPoint = vdPolyline3.getParamAtPoint(gPoint5);
+				double paramAtPoint2 = vdPolyline3.getParamAtPoint(gPoint6);
+				// The midpoint of this polyline between the two crossings tells which part lies
+				// inside the cutter. If it is outside, the crossing roles are swapped so the
+				// inside part is the one removed.
+				gPoint otherPoint = vdPolyline3.getPointAtParam((paramAtPoint + paramAtPoint2) / 2.0);
+				otherPoint = vdPolyline3.ECSMatrix.GetInvertion().Transform(otherPoint);
+				if (!new Region(vdPolyline2.GetSamplePoints(0, 0.0)).IsPointInside(otherPoint))
+				{
+					gPoint5 = gPoints4.Last();
+					gPoint6 = gPoints4[0];
+				}
+				if (!vdPolyline3.SetStartVertex(gPoint5))
+				{
+					return false;
+				}
+				if (!vdPolyline2.SetStartVertex(gPoint5))
+				{
+					return false;
+				}
+				vdPolyline3.VertexList.makeClosed();
+				vdPolyline2.VertexList.makeClosed();
+				int num9 = vdPolyline3.VertexList.FindVertexPoint(gPoint6);
+				if (num9 == -1)
+				{
+					return false;
+				}
+				// Drops the vertices of this polyline up to the exit point, leaving the part from
+				// the exit round to the entry.
+				for (int k = 0; k < num9; k++)
+				{
+					vdPolyline3.VertexList.RemoveAt(0);
+				}
+				num9 = vdPolyline2.VertexList.FindVertexPoint(gPoint6);
+				if (num9 == -1)
+				{
+					return false;
+				}
+				for (int k = 0; k < num9; k++)
+				{
+					vdPolyline2.VertexList.RemoveAt(0);
+				}
+				// The cutter's remaining part is reversed so it runs from the entry back to the
+				// exit, continuing this outline's direction.
+				vdPolyline2.VertexList.Reverse();
+				vdPolyline2.VertexList.RemoveEqualPoints();
+				vdPolyline2.VertexList.RemoveInLinePoints();
+				Vertex vertexItem = vdPolyline2.VertexList.Last();
+				int num12 = vdPolyline3.VertexList.FindVertexPoint(vertexItem);
+				if (num12 != -1)
+				{
+					// The joining vertex takes the bulge this polyline had there, so the segment
+					// leaving the seam keeps its original shape.
+					vdPolyline2.VertexList.Last().Bulge = vdPolyline3.VertexList[num12].Bulge;
+				}
+				vdPolyline3.VertexList.AddRange(vdPolyline2.VertexList);
+				vdPolyline3.VertexList.RemoveEqualPoints();
+				vdPolyline3.VertexList.RemoveInLinePoints();
+				VertexList = vdPolyline3.VertexList;
+				Update();
+				flag = (VertexList.Count != 0);
+			}
+			catch
+			{
+				flag = false;
+			}
+			finally
+			{
+				Globals.DefaultLinearEquality = defaultLinearEquality;
+				Globals.DefaultPointEquality = defaultPointEquality;
+			}
+			return flag;
+		}
+
+		public vdCurves Combine(vdCurve curve, CombineMode combineMode)
+		{
+			return Combine(curve, combineMode, 0.0);
+		}
+
+		/// <summary>
+		/// Applies a boolean operation with another closed planar curve and returns each resulting
+		/// contour as a new polyline. An empty collection means the input was unusable or no
+		/// contour came out; this polyline is not changed.
+		/// </summary>
+		public vdCurves Combine(vdCurve curve, CombineMode combineMode, double FixArcEquality)
+		{
+			vdCurves vdCurves2 = new vdCurves();
+			if (!Is2D())
+			{
+				return vdCurves2;
+			}
+			int curveResolution = 0;
+			double pixelSize = 0.0;
+			// A positive FixArcEquality samples finely (resolution 10000, pixel size height/1000)
+			// so that sampled arcs can later be recognised and converted back into bulges.
+			if (FixArcEquality > 0.0)
+			{
+				curveResolution = 10_000;
+				pixelSize = BoundingBox.Height / 1000.0;
+			}
+			gPoints gps2 = GetSamplePoints(curveResolution, pixelSize);
+			if (gps2.Count == 0)
+			{
+				return vdCurves2;
+			}
+			gPoints gps2_1 = curve.GetSamplePoints(curveResolution, pixelSize);
+			// The other curve is moved into this polyline's ECS, so both sample sets share one
+			// coordinate system.
+			curve.ECSMatrix.Transform(gps2_1);
+			ECSMatrix.GetInvertion().Transform(gps2_1);
+			if (gps2_1.Count == 0)
+			{
+				return vdCurves2;
+			}
+			if (!gps2.IsClosed())
+			{
+				return vdCurves2;
+			}
+			if (!gps2_1.IsClosed())
+			{
+				return vdCurves2;
+			}
+			gps2.RemoveEqualPoints();
+			gps2_1.RemoveEqualPoints();
+			// The clipper is two-dimensional, so every point of the other curve must share this
+			// polyline's elevation.
+			double z = gps2[0].z;
+			foreach (gPoint item in gps2_1)
+			{
+				if (!Globals.AreEqual(item.z, z, Globals.DefaultPointEquality))
+				{
+					return vdCurves2;
+				}
+			}
+			vdArray<ClippingOperation> plOp = new vdArray<ClippingOperation>();
+			vdArray<gPoints> vdArray = new vdArray<gPoints>();
+			vdArray.AddItem(gps2);
+			vdArray.AddItem(gps2_1);
+			// The CombineMode values are cast directly, so their order must match
+			// ClippingOperation.
+			plOp.AddItem((ClippingOperation)combineMode);
+			plOp.AddItem((ClippingOperation)combineMode);
+			object countoursPolygonObject = PolygonClipper.getCountoursPolygonObject(vdArray, plOp);
+			if (countoursPolygonObject == null)
+			{
+				return vdCurves2;
+			}
+			vdArray<gPoints> countours = PolygonClipper.getCountours(countoursPolygonObject, vdArray);
+			if (countours == null || countours.Count == 0)
+			{
+				return vdCurves2;
+			}
+			if (FixArcEquality > 0.0)
+			{
+				vdArray<vdArc> vdArray2 = new vdArray<vdArc>();
+				vdArray<double[]> vdArray3 = new vdArray<double[]>();
+				for (int i = 0; i < VertexList.Count; i++)
+				{
+					vdArc vdArc2 = GetFigureAtSegmentIndex(i) as vdArc;
+					if (vdArc2 != null)
+					{
+						vdArray2.AddItem(vdArc2);
+					}
+				}
+				if (curve is vdPolyline)
+				{
+					vdPolyline vdPolyline2 = curve as vdPolyline;
+					for (int j = 0; j < vdPolyline2.VertexList.Count; j++)
+					{
+						vdArc vdArc3 = vdPolyline2.GetFigureAtSegmentIndex(j) as vdArc;
+						if (vdArc3 != null)
+						{
+							vdArray2.AddItem(vdArc3);
+						}
+					}
+				}
+				else if (curve is vdCircle)
+				{
+					vdCircle vdCircle2 = curve as vdCircle;
+					vdArc vdArc5 = new vdArc();
+					vdArc5.Center = vdCircle2.Center;
+					vdArc5.Radius = vdCircle2.Radius;
+					vdArc5.StartAngle = 0.0;
+					// A circle becomes two half arcs. The angle is a decimal pi; the bulge
+					// recovery only needs the pieces to cover the circle.
+					vdArc5.EndAngle = 3.1415926535898;
+					vdArray2.AddItem(vdArc5);
+					vdArc vdArc3 = new vdArc();
+					vdArc3.Center = vdCircle2.Center;
+					vdArc3.Radius = vdCircle2.Radius;
+					vdArc3.StartAngle = 3.1415926535898;
+					vdArc3.EndAngle = 0.0;
+					vdArray2.AddItem(vdArc3);
+				}
+				foreach (vdArc item in vdArray2)
+				{
+					// For each arc, num8 is the sagitta of one sampling chord and item2 a spacing
+					// tolerance derived from it. Together they decide whether consecutive contour
+					// points lie on the arc. For a 90° arc at radius 10 in 8 segments, each step
+					// is about 0.196 rad and the sagitta is about 0.048.
+					double num7 = Globals.FixAngle(Globals.FixAngle(item.EndAngle) - Globals.FixAngle(item.StartAngle));
+					int arcNumSegments = Globals.getArcNumSegments(curveResolution, pixelSize, item.Radius, num7);
+					num7 /= (double)arcNumSegments;
+					double num8 = Math.Abs(item.Radius - Math.Cos(num7 / 2.0) * item.Radius);
+					double item2 = 2.0 * num8 / Math.Tan(num7 / 4.0);
+					vdArray3.AddItem(new double[2]
+					{
+						num8,
+						item2
+					});
+				}
+				foreach (gPoints item5 in countours)
+				{
+					Vertexes vertexes = new Vertexes();
+					for (int j = 0; j < item5.Count - 1; j++)
+					{
+						double bulge = 0.0;
+						int num10 = 0;
+						for (int i = 0; i < vdArray2.Count; i++)
+						{
+							vdArc vdArc6 = vdArray2[i];
+							// Counts how many consecutive contour points lie on the arc's circle
+							// with chords short enough to be sampling steps. A run of more than
+							// two points is treated as part of that arc.
+							while (j + num10 < item5.Count - 1)
+							{
+								double num12 = item5[j + num10].Distance2D(vdArc6.Center);
+								double num13 = item5[j + num10].Distance2D(item5[j + num10 + 1]);
+								if (!Globals.AreEqual(num12, vdArc6.Radius, vdArray3[i][0]))
+								{
+									break;
+								}
+								if (!Globals.AreEqual(num13, 0.0, vdArray3[i][1] * 1.5))
+								{
+									num10++;
+									break;
+								}
+								num10++;
+								if (j + num10 == item5.Count - 1)
+								{
+									num10++;
+								}
+							}
+							if (num10 > 2)
+							{
+								gPoints gPoints5 = new gPoints();
+								for (int k = 0; k < num10; k++)
+								{
+									gPoints5.Add(item5[j + k]);
+								}
+								double num16 = gPoints5.Area();
+								if (!Globals.AreEqual(num16, 0.0, Globals.DefaultAreaEquality))
+								{
+									double angle = vdArc6.Center.GetAngle(gPoints5[0]);
+									double angle2 = vdArc6.Center.GetAngle(gPoints5[gPoints5.Count - 1]);
+									// A positive area of the run means it turns the other way
+									// relative to the arc's angles, so the angles swap and the
+									// bulge sign flips.
+									if (num16 > 0.0)
+									{
+										double num17 = angle;
+										angle = angle2;
+										angle2 = num17;
+									}
+									double num18 = Globals.FixAngle(angle2 - angle);
+									bulge = Globals.Arc2BulgeChord(vdArc6.Center, vdArc6.Radius, gPoints5[0].Distance2D(gPoints5[gPoints5.Count - 1]), num18);
+									if (num16 > 0.0)
+									{
+										bulge *= -1.0;
+									}
+									// Skips the interior samples of the recognised arc, so the
+									// next vertex starts at the arc's end point.
+									num10 = gPoints5.Count - 2;
+									break;
+								}
+							}
+							num10 = 0;
+						}
+						vertexes.Add(item5[j].x, item5[j].y, item5[j].z, bulge);
+						j += num10;
+					}
+					vertexes.Add(item5[item5.Count - 1]);
+					vertexes.RemoveEqualPoints();
+					vertexes.RemoveInLinePoints();
+					if (vertexes.Count >= 2)
+					{
+						vdPolyline vdPolyline3 = new vdPolyline();
+						vdPolyline3.MatchProperties(this, Document);
+						ECSMatrix.Transform(vertexes);
+						vdPolyline3.VertexList = new Vertexes(vertexes);
+						// Contours with no area are dropped; they come from touching edges rather
+						// than real regions.
+						if (!Globals.AreEqual(vdPolyline3.Area(CheckSelfIntersect: false), 0.0, Globals.DefaultAreaEquality))
+						{
+							vdCurves2.AddItem(vdPolyline3);
+						}
+					}
+				}
+			}
+			else
+			{
+				foreach (gPoints item6 in countours)
+				{
+					vdPolyline vdPolyline4 = new vdPolyline();
+					vdPolyline4.MatchProperties(this, Document);
+					ECSMatrix.Transform(item6);
+					vdPolyline4.VertexList = new Vertexes(item6);
+					vdCurves2.AddItem(vdPolyline4);
+				}
+			}
+			return vdCurves2;
+		}
+
+		public bool GetBoundaryPolyFromPoint(gPoint origin, double equality, Keys CancelActionKey)
+		{
+			return GetBoundaryPolyFromPoint(origin, equality, Flat2d: false, CancelActionKey);
+		}
+
+		public bool GetBoundaryPolyFromPoint(gPoint origin, double equality, bool Flat2d, Keys CancelActionKey)
+		{
+			vdDocument document = Document;
+			if (document == null)
+			{
+				return false;
+			}
+			Vertexes vertexes = BoundaryPoly.getBoundaryPoly(origin, document, document.ActionLayout.Entities, equality, breakAtIntersections: true, CancelActionKey, Flat2d);
+			if (vertexes == null || vertexes.Count == 0)
+			{
+				return false;
+			}
+			VertexList = vertexes;
+			return true;
+		}
+
+		public bool GetBoundaryPolyFromPoint(gPoint origin, double equality)
+		{
+			return GetBoundaryPolyFromPoint(origin, equality, Keys.None);
+		}
+
+		/// <summary>
+		/// Works in ECS: the test point is moved into the polyline's plane before it is compared
+		/// with the sampled outline.
+		/// </summary>
+		public override double TestOffsetSide(gPoint pt)
+		{
+			gPoints samplePointsThis = GetSamplePointsThis(0, 0.0);
+			gPoint pt2 = ECSMatrix.GetInvertion().Transform(pt);
+			return samplePointsThis.TestOffsetSide(pt2);
+		}
+
+		public vdCurves getOffsetCurveEx(double offsetDist, int curveResolution, double Equality)
+		{
+			vdCurves vdCurves2 = new vdCurves();
+			vdArray<Vertexes> vdArray = OffsetStatic.Offset(new Vertexes(GetSamplePoints(curveResolution, BoundingBox.Height / 1024.0)), offsetDist);
+			if (vdArray != null)
+			{
+				foreach (Vertexes item in vdArray)
+				{
+					bool flag = item.IsClosed();
+					if (flag)
+					{
+						item.RemoveAt(item.Count - 1);
+					}
+					ECSMatrix.Transform(item);
+					vdPolyline vdPolyline2 = new vdPolyline();
+					vdPolyline2.SetUnRegisterDocument(Document);
+					vdPolyline2.MatchProperties(this, null);
+					vdPolyline2.VertexList = item;
+					if (flag)
+					{
+						vdPolyline2.Flag = VdConstPlineFlag.PlFlagCLOSE;
+					}
+					vdCurves2.AddItem(vdPolyline2);
+				}
+			}
+			return vdCurves2;
+		}
+
+		/// <summary>
+		/// Offsets the polyline by offsetDist and returns one polyline per resulting piece, already
+		/// in world coordinates. Closed results drop their duplicated last vertex and are flagged
+		/// closed instead.
+		/// </summary>
+		public override vdCurves getOffsetCurve(double offsetDist)
+		{
+			vdCurves vdCurves2 = new vdCurves();
+			Vertexes v = new Vertexes(VertexList);
+			// A closed flag is made explicit by repeating the first vertex, so the offset routine
+			// sees the closing segment.
+			if (Flag == VdConstPlineFlag.PlFlagCLOSE && !v.IsClosed(0.0001))
+			{
+				v.Add((Vertex)VertexList[0].Clone());
+			}
+			ECSMatrix.GetInvertion().Transform(v);
+			// Spline polylines are offset on their samples (17 per span) and the results are
+			// marked as fitting splines again.
+			Vertexes original = new Vertexes(GetSamplePoints((SPlineFlag != 0) ? 17 : 0, 0.0));
+			if (SPlineFlag != 0)
+			{
+				v = original;
+			}
+			vdArray<Vertexes> vdArray = OffsetStatic.Offset(v, original, offsetDist);
+			if (vdArray != null)
+			{
+				foreach (Vertexes item in vdArray)
+				{
+					bool flag = item.IsClosed();
+					if (flag)
+					{
+						item.RemoveAt(item.Count - 1);
+					}
+					ECSMatrix.Transform(item);
+					vdPolyline vdPolyline2 = new vdPolyline();
+					vdPolyline2.SetUnRegisterDocument(Document);
+					vdPolyline2.MatchProperties(this, null);
+					vdPolyline2.VertexList = item;
+					if (flag)
+					{
+						vdPolyline2.Flag = VdConstPlineFlag.PlFlagCLOSE;
+					}
+					else
+					{
+						vdPolyline2.Flag = VdConstPlineFlag.PlFlagOPEN;
+					}
+					if (SPlineFlag != 0)
+					{
+						vdPolyline2.SPlineFlag = VdConstSplineFlag.SFlagFITTING;
+					}
+					vdPolyline2.Update();
+					vdCurves2.AddItem(vdPolyline2);
+				}
+			}
+			return vdCurves2;
+		}
+
+		public void getSplineData(out gPoints controlpoints, out DoubleArray knots, out DoubleArray weights, out Vector startTangent, out Vector endTangent)
+		{
+			gPoints FittingPoints = null;
+			getSplineData(out controlpoints, out knots, out weights, out startTangent, out endTangent, out FittingPoints);
+		}
+
+		public void getSplineData(out gPoints controlpoints, out DoubleArray knots, out DoubleArray weights, out Vector startTangent, out Vector endTangent, out gPoints FittingPoints)
+		{
+			int degree = 0;
+			getSplineData(out degree, out controlpoints, out knots, out weights, out startTangent, out endTangent, out FittingPoints);
+		}
+
+		/// <summary>
+		/// Produces spline data in world coordinates. Fitting splines are interpolated in the plane
+		/// of the points; control-point splines use the vertices as control points and compute
+		/// knots and weights. The interpolation runs in a plane-local frame, so results are
+		/// transformed back by the inverse plane and then by ECSMatrix.
+		/// </summary>
+		public void getSplineData(out int degree, out gPoints controlpoints, out DoubleArray knots, out DoubleArray weights, out Vector startTangent, out Vector endTangent, out gPoints FittingPoints)
+		{
+			degree = 3;
+			bool closedLoop = Flag == VdConstPlineFlag.PlFlagCLOSE;
+			startTangent = StartTangent;
+			endTangent = EndTangent;
+			knots = new DoubleArray();
+			weights = new DoubleArray();
+			controlpoints = new gPoints();
+			FittingPoints = null;
+			gPoints gPoints3 = new gPoints();
+			foreach (Vertex item in (IEnumerable)VertexList)
+			{
+				gPoints3.Add(new gPoint(item.VertexPoint));
+			}
+			if (closedLoop)
+			{
+				gPoints3.makeClosed();
+			}
+			if (SPlineFlag == VdConstSplineFlag.SFlagFITTING)
+			{
+				Matrix invertion = ECSMatrix.GetInvertion();
+				gPoints gPoints4 = new gPoints();
+				gPoints4.AddRange(gPoints3);
+				invertion.Transform(gPoints4);
+				Matrix plane = gPoints4.GetPlane();
+				plane.Transform(gPoints4);
+				Vector startTangent2 = null;
+				Vector endTangent2 = null;
+				if ((object)StartTangent != (object)null)
+				{
+					startTangent2 = new Vector(StartTangent);
+					invertion.TransformVector(startTangent2, false);
+					plane.TransformVector(startTangent2, false);
+				}
+				if ((object)EndTangent != (object)null)
+				{
+					endTangent2 = new Vector(EndTangent);
+					invertion.TransformVector(endTangent2, false);
+					plane.TransformVector(endTangent2, false);
+				}
+				BSpline interpolatedCubicBSpline = BSpline.GetInterpolatedCubicBSpline(gPoints4, closedLoop, 8, startTangent2, endTangent2, out startTangent, out endTangent);
+				FittingPoints = new gPoints();
+				if (interpolatedCubicBSpline != null)
+				{
+					degree = interpolatedCubicBSpline.Degree;
+					knots.AddRange(interpolatedCubicBSpline.Knots);
+					weights.AddRange(interpolatedCubicBSpline.Weights);
+					controlpoints.AddRange(interpolatedCubicBSpline.ControlPoints);
+					plane.GetInvertion().Transform(controlpoints);
+					ECSMatrix.Transform(controlpoints);
+					if (interpolatedCubicBSpline.FittingPoints != null)
+					{
+						FittingPoints.AddRange(interpolatedCubicBSpline.FittingPoints);
+						plane.GetInvertion().Transform(FittingPoints);
+						ECSMatrix.Transform(FittingPoints);
+					}
+					else
+					{
+						FittingPoints.AddRange(gPoints3);
+					}
+				}
+				else
+				{
+					controlpoints = gPoints3;
+					FittingPoints.AddRange(gPoints3);
+				}
+			}
+			else
+			{
+				ECSMatrix.GetInvertion().Transform(gPoints3);
+				degree = 3;
+				if (SPlineFlag == VdConstSplineFlag.SFlagQUADRATIC)
+				{
+					degree = 2;
+				}
+				controlpoints.AddRange(gPoints3);
+				if (gPoints3.Count > 2)
+				{
+					gPoints gPoints5 = new gPoints();
+					gPoints5.AddRange(gPoints3);
+					gPoints5.GetPlane().Transform(gPoints5);
+					BSpline bSpline2 = new BSpline(gPoints5, 8, closedLoop, degree, Weights, Knots);
+					degree = bSpline2.Degree;
+					foreach (double knot in bSpline2.Knots)
+					{
+						knots.Add(knot);
+					}
+					foreach (double weight in bSpline2.Weights)
+					{
+						weights.Add(weight);
+					}
+				}
+				else
+				{
+					for (int i = 0; i < gPoints3.Count + degree; i++)
+					{
+						knots.Add(0.0);
+					}
+				}
+				ECSMatrix.Transform(controlpoints);
+			}
+		}
+
+		/// <summary>
+		/// Stored knots are used only when there are more knots than vertices; otherwise they are
+		/// computed, matching the threshold Serialize uses to decide whether knots are stored.
+		/// </summary>
+		public DoubleArray CalculateKnots()
+		{
+			if (Knots.Count > VertexList.Count)
+			{
+				return Knots;
+			}
+			gPoints controlpoints = null;
+			DoubleArray knots = null;
+			DoubleArray weights = null;
+			Vector startTangent = null;
+			Vector endTangent = null;
+			getSplineData(out controlpoints, out knots, out weights, out startTangent, out endTangent);
+			return knots;
+		}
+
+		public gPoints CalculateControlPoints()
+		{
+			gPoints controlpoints = null;
+			DoubleArray knots = null;
+			DoubleArray weights = null;
+			Vector startTangent = null;
+			Vector endTangent = null;
+			getSplineData(out controlpoints, out knots, out weights, out startTangent, out endTangent);
+			return controlpoints;
+		}
+
+		/// <summary>
+		/// Repeatedly joins curves from the selection onto this polyline until no more attach. The
+		/// whole pass is one undo group, and the joined curves are returned. When isHatchValidated
+		/// is set, joining stops once the outline closes.
+		/// </summary>
+		internal vdEntities JoinEntities(vdSelection entities, double equality, bool isHatchValidated, bool use2dcompare)
+		{
+			vdEntities vdEntities2 = new vdEntities();
+			if (entities == null || entities.Count == 0)
+			{
+				return vdEntities2;
+			}
+			if (Document != null)
+			{
+				Document.UndoHistory.StoreUndoGroup(enabled: true);
+			}
+			vdEntities vdEntities3 = new vdEntities();
+			foreach (vdFigure item in (IEnumerable)entities)
+			{
+				if (item is vdCurve)
+				{
+					vdEntities3.AddItem(item);
+				}
+			}
+			bool flag;
+			do
+			{
+				flag = false;
+				for (int i = 0; i < vdEntities3.Count; i++)
+				{
+					if (isHatchValidated && VertexList.IsClosed())
+					{
+						break;
+					}
+					flag = JoinEntity((vdCurve)vdEntities3[i], equality, use2dcompare);
+					if (flag)
+					{
+						vdEntities2.AddItem(vdEntities3[i]);
+						vdEntities3.RemoveAt(i);
+						break;
+					}
+				}
+			}
+			while (flag);
+			if (Document != null)
+			{
+				Document.UndoHistory.StoreUndoGroup(enabled: false);
+			}
+			return vdEntities2;
+		}
+
+		public vdEntities JoinEntities(vdSelection entities, double equality)
+		{
+			return JoinEntities(entities, equality, isHatchValidated: false, use2dcompare: false);
+		}
+
+		public vdEntities JoinEntities(vdSelection entities, double equality, bool use2dcompare)
+		{
+			return JoinEntities(entities, equality, isHatchValidated: false, use2dcompare);
+		}
+
+		public bool JoinEntity(vdCurve _figure, double equality)
+		{
+			return JoinEntity(_figure, equality, use2dcompare: false);
+		}
+
+		private static bool AreEqualPoints(gPoint p1, gPoint p2, double equality, bool use2dcompare)
+		{
+			if (!use2dcompare)
+			{
+				return p1.AreEqual(p2, equality);
+			}
+			return Globals.AreEqual(p1.x, p2.x, equality) && Globals.AreEqual(p1.y, p2.y, equality);
+		}
+
+		/// <summary>
+		/// Appends a curve that shares an end point with this polyline, reversing either side as
+		/// needed. A curve with opposite extrusion is accepted only when neither side has bulges or
+		/// spline data, because flipping the plane would invert the arcs.
+		/// </summary>
+		public bool JoinEntity(vdCurve _figure, double equality, bool use2dcompare)
+		{
+			if (_figure == null)
+			{
+				return false;
+			}
+			// A closed outline with more than two vertices has no free end to join to.
+			if (VertexList.IsClosed() && VertexList.Count > 2)
+			{
+				return false;
+			}
+			bool flag = false;
+			bool flag2 = true;
+			flag2 = HasBulges() || !(_figure is vdPolyline) || ((vdPolyline)_figure).SPlineFlag != 0 || ((vdPolyline)_figure).HasBulges();
+			if (!_figure.ExtrusionVector.AreEqual(ExtrusionVector))
+			{
+				flag = (_figure.ExtrusionVector * -1.0).AreEqual(ExtrusionVector);
+				if (!flag && flag2)
+				{
+					return false;
+				}
+			}
+			Matrix eCSMatrix = _figure.ECSMatrix;
+			Vertexes vertexes = new Vertexes();
+			if (_figure is vdPolyline)
+			{
+				vdPolyline vdPolyline2 = (vdPolyline)_figure;
+				if (vdPolyline2.VertexList.Count <= 1)
+				{
+					return false;
+				}
+				if (vdPolyline2.SPlineFlag != 0)
+				{
+					gPoints samplePoints = vdPolyline2.GetSamplePoints(0, 0.0);
+					eCSMatrix.Transform(samplePoints);
+					vertexes.AddRange(samplePoints);
+				}
+				else
+				{
+					vertexes.AddRange(vdPolyline2.VertexList);
+				}
+			}
+			else if (_figure is vdArc)
+			{
+				vdArc vdArc2 = (vdArc)_figure;
+				gPoint gPoint2 = new gPoint();
+				double num = Globals.Arc2Bulge(gPoint2, vdArc2.Radius, vdArc2.StartAngle, vdArc2.EndAngle);
+				if (flag)
+				{
+					num *= -1.0;
+				}
+				vertexes.Add(new Vertex(gPoint.Polar(gPoint2, vdArc2.StartAngle, vdArc2.Radius), num));
+				vertexes.Add(new Vertex(gPoint.Polar(gPoint2, vdArc2.EndAngle, vdArc2.Radius), num));
+				eCSMatrix.Transform(vertexes);
+			}
+			else
+			{
+				gPoints samplePoints2 = _figure.GetSamplePoints(0, 0.0);
+				eCSMatrix.Transform(samplePoints2);
+				vertexes.AddRange(samplePoints2);
+			}
+			if (flag)
+			{
+				vertexes.Reverse();
+			}
+			Vertexes vertexes2 = VertexList.Clone() as Vertexes;
+			if (vertexes2.Count > 0)
+			{
+				gPoint vertexPoint = vertexes[0].VertexPoint;
+				gPoint vertexPoint2 = vertexes.Last().VertexPoint;
+				// Matching the other curve's start to this start means this list is reversed, so
+				// the join happens at this polyline's end.
+				if (AreEqualPoints(vertexPoint, vertexes2[0].VertexPoint, equality, use2dcompare))
+				{
+					vertexes2.Reverse();
+				}
+				else if (AreEqualPoints(vertexPoint2, vertexes2[0].VertexPoint, equality, use2dcompare))
+				{
+					if (!AreEqualPoints(vertexPoint, vertexes2.Last(), equality, use2dcompare))
+					{
+						vertexes2.Reverse();
+						vertexes.Reverse();
+					}
+				}
+				else if (!AreEqualPoints(vertexPoint, vertexes2.Last(), equality, use2dcompare))
+				{
+					if (AreEqualPoints(vertexPoint2, vertexes2.Last(), equality, use2dcompare))
+					{
+						vertexes.Reverse();
+					}
+					else
+					{
+						return false;
+					}
+				}
+				// The shared vertex is removed from this list; the appended curve supplies it
+				// again.
+				vertexes2.RemoveAt(vertexes2.Count - 1);
+			}
+			vertexes2.AddRange(vertexes);
+			VertexList = vertexes2;
+			return true;
+		}
+
+		/// <summary>
+		/// Rotates the vertex list so the vertex at pt becomes the first one. For closed shapes the
+		/// result is closed again by duplicating the new start at the end. Returns false when pt is
+		/// not already a vertex, so callers insert the point first.
+		/// </summary>
+		private bool SetStartVertex(gPoint pt)
+		{
+			int num = VertexList.FindVertexPoint(pt);
+			if (num == -1)
+			{
+				return false;
+			}
+			Vertexes vertexes = new Vertexes(VertexList.Count);
+			for (int i = 0; i < VertexList.Count; i++)
+			{
+				// The modulo wraps the index; with 5 vertices and num = 3 the new order is 3, 4,
+				// 0, 1, 2.
+				vertexes.Add(VertexList[(num + i) % VertexList.Count]);
+			}
+			if (VertexList.IsClosed() || Flag == VdConstPlineFlag.PlFlagCLOSE)
+			{
+				if (!vertexes.IsClosed())
+				{
+					vertexes.makeClosed();
+				}
+			}
+			VertexList = vertexes;
+			return true;
+		}
+
+		/// <summary>
+		/// Builds the pairs of adjacent non-degenerate segments for filleting, each with a point
+		/// near the middle of both segments. Zero-length segments are skipped and index is
+		/// decreased for each one removed before it, so it keeps pointing at the same corner. For
+		/// an open polyline the first entry is empty.
+		/// </summary>
+		private vdArray<FilletParams> GetFilletPoints(ref int index)
+		{
+			bool flag = VertexList.IsClosed() || Flag == VdConstPlineFlag.PlFlagCLOSE;
+			vdArray<FilletParams> vdArray2 = new vdArray<FilletParams>();
+			double num = 0.0;
+			CalculateEntities();
+			vdEntities vdEntities2 = new vdEntities();
+			int num2 = -1;
+			foreach (vdFigure mEntity in mEntities)
+			{
+				num2++;
+				vdCurve vdCurve2 = mEntity as vdCurve;
+				if (vdCurve2 == null || Globals.AreEqualLength(vdCurve2.Length(), 0.0))
+				{
+					if (num2 < index)
+					{
+						index--;
+					}
+				}
+				else
+				{
+					vdEntities2.AddItem(vdCurve2);
+				}
+			}
+			for (num2 = 0; num2 < vdEntities2.Count; num2++)
+			{
+				FilletParams item = default(FilletParams);
+				if (num2 == 0)
+				{
+					if (!flag)
+					{
+						vdCurve vdCurve3 = vdEntities2[num2] as vdCurve;
+						num += vdCurve3.Length();
+						vdArray2.AddItem(item);
+						continue;
+					}
+					item.curve1 = (vdEntities2[vdEntities2.Count - 1] as vdCurve);
+					item.ptOnCurve1 = getPointAtDist(Length() - item.curve1.Length() / 2.0);
+				}
+				else
+				{
+					item.curve1 = (vdEntities2[num2 - 1] as vdCurve);
+					item.ptOnCurve1 = getPointAtDist(num - item.curve1.Length() / 2.0);
+				}
+				item.curve2 = (vdEntities2[num2] as vdCurve);
+				item.ptOnCurve2 = getPointAtDist(num + item.curve2.Length() / 2.0);
+				num += item.curve2.Length();
+				vdArray2.AddItem(item);
+			}
+			return vdArray2;
+		}
+
+		/// <summary>
+		/// Fillets every corner with the given radius. A non-standard extrusion is handled by
+		/// filleting a flattened copy and mapping the result back. Equalities are tightened to
+		/// 0.0001 for the operation and restored afterwards.
+		/// </summary>
+		public void FilletRadius(double Radius)
+		{
+			if (Globals.AreEqual(Radius, 0.0, Globals.DefaultLinearEquality) || VertexList.Count <= 1)
+			{
+				return;
+			}
+			if (SPlineFlag != 0)
+			{
+				return;
+			}
+			vdEntities entities = new vdEntities();
+			bool flag = false;
+			if (!ExtrusionVector.Is001())
+			{
+				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
+				Matrix eCSMatrix = new Matrix(ECSMatrix);
+				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, checkClosed: false);
+				vdPolyline2.ExtrusionVector = new Vector();
+				vdPolyline2.FilletRadius(Radius);
+				eCSMatrix.Transform(vdPolyline2.VertexList, checkClosed: false);
+				VertexList = vdPolyline2.VertexList;
+				Update();
+				return;
+			}
+			double defaultPointEquality = Globals.DefaultPointEquality;
+			double defaultLinearEquality = Globals.DefaultLinearEquality;
+			Globals.DefaultPointEquality = 0.0001;
+			Globals.DefaultLinearEquality = 0.0001;
+			int index = -1;
+			vdArray<FilletParams> filletPoints = GetFilletPoints(ref index);
+			foreach (FilletParams item in filletPoints)
+			{
+				vdArc vdArc2 = internalFilletRadius2(Radius, item.curve1, item.curve2, item.ptOnCurve1, item.ptOnCurve2);
+				entities.AddItem(item.curve1);
+				if (vdArc2 != null)
+				{
+					flag = true;
+					entities.AddItem(vdArc2);
+				}
+			}
+			if (filletPoints != null && filletPoints.Count > 0 && !entities.FindItem(filletPoints.last().curve2))
+			{
+				entities.AddItem(filletPoints.last().curve2);
+			}
+			if (flag)
+			{
+				// Non-planar polylines without bulges are rejoined from sampled segments, so the
+				// arcs turn into straight runs.
+				bool flag2 = SPlineFlag == VdConstSplineFlag.SFlagSTANDARD && !Is2D() && !HasBulges();
+				bool flag3 = false;
+				vdPolyline vdPolyline3 = new vdPolyline();
+				vdPolyline3.MatchProperties(this, Document);
+				vdPolyline3.VertexList = new Vertexes();
+				foreach (vdFigure item2 in (IEnumerable)entities)
+				{
+					vdCurve vdCurve2 = item2 as vdCurve;
+					if (flag2)
+					{
+						gPoints gPoints2 = vdCurve2.GetSamplePoints(0, 0.0);
+						vdCurve2.ECSMatrix.Transform(gPoints2);
+						vdCurve2 = new vdPolyline
+						{
+							VertexList = new Vertexes(gPoints2),
+							ExtrusionVector = ((vdCurve)item2).ExtrusionVector
+						};
+					}
+					flag3 = vdPolyline3.JoinEntity(vdCurve2, Globals.DefaultPointEquality);
+					if (!flag3)
+					{
+						break;
+					}
+				}
+				if (flag3)
+				{
+					vdPolyline3.VertexList.RemoveEqualPoints();
+					VertexList = vdPolyline3.VertexList;
+				}
+			}
+			Globals.DefaultPointEquality = defaultPointEquality;
+			Globals.DefaultLinearEquality = defaultLinearEquality;
+			Update();
+		}
+
+		public bool FilletRadiusAtIndex(double Radius, int Index)
+		{
+			if (Globals.AreEqual(Radius, 0.0, Globals.DefaultLinearEquality) || VertexList.Count <= 1)
+			{
+				return false;
+			}
+			if (SPlineFlag != 0)
+			{
+				return false;
+			}
+			if (!ExtrusionVector.Is001())
+			{
+				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
+				Matrix eCSMatrix = new Matrix(ECSMatrix);
+				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, checkClosed: false);
+				vdPolyline2.ExtrusionVector = new Vector();
+				bool result2 = vdPolyline2.FilletRadiusAtIndex(Radius, Index);
+				eCSMatrix.Transform(vdPolyline2.VertexList, checkClosed: false);
+				VertexList = vdPolyline2.VertexList;
+				Update();
+				return result2;
+			}
+			vdEntities entities = new vdEntities();
+			vdArray<FilletParams> filletPoints = GetFilletPoints(ref Index);
+			if (Index >= filletPoints.Count)
+			{
+				return false;
+			}
+			double defaultPointEquality = Globals.DefaultPointEquality;
+			double defaultLinearEquality = Globals.DefaultLinearEquality;
+			Globals.DefaultPointEquality = 0.0001;
+			Globals.DefaultLinearEquality = 0.0001;
+			int num = 0;
+			bool flag = false;
+			vdArc vdArc2 = null;
+			foreach (FilletParams item in filletPoints)
+			{
+				if (num == Index)
+				{
+					vdArc2 = internalFilletRadius2(Radius, item.curve1, item.curve2, item.ptOnCurve1, item.ptOnCurve2);
+				}
+				entities.AddItem(item.curve1);
+				if (num == Index && vdArc2 != null)
+				{
+					flag = true;
+					entities.AddItem(vdArc2);
+				}
+				num++;
+			}
+			if (filletPoints != null && filletPoints.Count > 0 && !entities.FindItem(filletPoints.last().curve2))
+			{
+				entities.AddItem(filletPoints.last().curve2);
+			}
+			if (flag)
+			{
+				bool flag2 = SPlineFlag == VdConstSplineFlag.SFlagSTANDARD && !Is2D() && !HasBulges();
+				bool flag3 = false;
+				vdPolyline vdPolyline3 = new vdPolyline();
+				vdPolyline3.MatchProperties(this, Document);
+				vdPolyline3.VertexList = new Vertexes();
+				foreach (vdFigure item2 in (IEnumerable)entities)
+				{
+					vdCurve vdCurve2 = item2 as vdCurve;
+					if (flag2)
+					{
+						gPoints gPoints2 = vdCurve2.GetSamplePoints(0, 0.0);
+						vdCurve2.ECSMatrix.Transform(gPoints2);
+						vdCurve2 = new vdPolyline
+						{
+							VertexList = new Vertexes(gPoints2),
+							ExtrusionVector = ((vdCurve)item2).ExtrusionVector
+						};
+					}
+					flag3 = vdPolyline3.JoinEntity(vdCurve2, Globals.DefaultPointEquality);
+					if (!flag3)
+					{
+						break;
+					}
+				}
+				if (flag3)
+				{
+					vdPolyline3.VertexList.RemoveEqualPoints();
+					VertexList = vdPolyline3.VertexList;
+				}
+				else
+				{
+					vdArc2 = null;
+				}
+			}
+			Globals.DefaultPointEquality = defaultPointEquality;
+			Globals.DefaultLinearEquality = defaultLinearEquality;
+			Update();
+			return vdArc2 != null;
+		}
+
+		/// <summary>
+		/// Fillets two segments and returns the arc, or null. When the arc's ends do not lie on the
+		/// original segments or the trimmed segments leave the polyline, both segments are restored
+		/// from clones and the fillet is rejected.
+		/// </summary>
+		private vdArc internalFilletRadius2(double Radius, vdCurve seg1, vdCurve seg2, gPoint p1, gPoint p2)
+		{
+			if (seg1 == null || seg2 == null)
+			{
+				return null;
+			}
+			if (Globals.AreEqual(seg1.Length(), 0.0, 1E-07))
+			{
+				return null;
+			}
+			if (Globals.AreEqual(seg2.Length(), 0.0, 1E-07))
+			{
+				return null;
+			}
+			vdCurve vdCurve2 = seg1.Clone(null) as vdCurve;
+			vdCurve vdCurve3 = seg2.Clone(null) as vdCurve;
+			IvdFillet vdFillet = seg1 as IvdFillet;
+			IvdFillet vdFillet2 = seg2 as IvdFillet;
+			if (vdFillet == null || vdFillet2 == null)
+			{
+				return null;
+			}
+			vdArc arc = new vdArc();
+			bool flag = vdFillet.Fillet(Radius, ref seg2, p1, p2, out arc);
+			if (arc != null && ((!vdCurve2.PointOnCurve(arc.getStartPoint(), IsInECS: false) && !vdCurve3.PointOnCurve(arc.getStartPoint(), IsInECS: false)) || (!vdCurve2.PointOnCurve(arc.getEndPoint(), IsInECS: false) && !vdCurve3.PointOnCurve(arc.getEndPoint(), IsInECS: false)) || Globals.AreEqual(arc.Length(), 0.0, 1E-07) || !PointOnCurve(seg1.getStartPoint(), IsInECS: false) || !PointOnCurve(seg1.getEndPoint(), IsInECS: false) || !PointOnCurve(seg2.getStartPoint(), IsInECS: false) || !PointOnCurve(seg2.getEndPoint(), IsInECS: false)))
+			{
+				arc = null;
+				seg1.MatchProperties(vdCurve2, Document);
+				seg2.MatchProperties(vdCurve3, Document);
+				flag = false;
+			}
+			if (!flag)
+			{
+				return null;
+			}
+			return arc;
+		}
+
+		/// <summary>
+		/// Fillets a segment of this polyline against a segment of another line, arc or polyline.
+		/// All segments plus the arc are rejoined into a new vertex list. The other figure's
+		/// segment is looked up by pointOnThis, so that point must be near both figures.
+		/// </summary>
+		public bool Fillet(double Radius, ref vdCurve withObject, gPoint pointOnThis, gPoint pointOnWithObject, out vdArc arc)
+		{
+			arc = null;
+			int num = SegmentIndexFromPoint(pointOnThis, Globals.DefaultPointEquality);
+			if (num == -1)
+			{
+				return false;
+			}
+			vdCurve figureAtSegmentIndex = GetFigureAtSegmentIndex(num);
+			if (figureAtSegmentIndex == null)
+			{
+				return false;
+			}
+			IvdFillet vdFillet = figureAtSegmentIndex as IvdFillet;
+			if (vdFillet == null)
+			{
+				return false;
+			}
+			vdPolyline vdPolyline2 = new vdPolyline();
+			if (withObject is vdLine)
+			{
+				vdPolyline2 = ((vdLine)(object)withObject).AsPolyline();
+			}
+			else if (withObject is vdArc)
+			{
+				vdPolyline2 = ((vdArc)(object)withObject).AsPolyline();
+			}
+			else
+			{
+				if (!(withObject is vdPolyline))
+				{
+					return false;
+				}
+				vdPolyline2 = (vdPolyline)withObject;
+			}
+			int num2 = vdPolyline2.SegmentIndexFromPoint(pointOnThis, Globals.DefaultPointEquality);
+			if (num2 == -1)
+			{
+				return false;
+			}
+			vdCurve figureAtSegmentIndex2 = vdPolyline2.GetFigureAtSegmentIndex(num2);
+			if (figureAtSegmentIndex2 == null)
+			{
+				return false;
+			}
+			if (!(figureAtSegmentIndex2 is IvdFillet))
+			{
+				return false;
+			}
+			if (!vdFillet.Fillet(Radius, ref figureAtSegmentIndex2, pointOnThis, pointOnWithObject, out arc))
+			{
+				return false;
+			}
+			vdSelection vdSelection2 = new vdSelection();
+			vdSelection2.AddItem(vdFillet);
+			int num3 = GetNumSegments();
+			for (int i = 0; i < num3; i++)
+			{
+				if (i != num)
+				{
+					vdSelection2.AddItem(GetSegmentAtIndex(i));
+				}
+			}
+			if (arc != null)
+			{
+				vdSelection2.AddItem(arc);
+			}
+			int num4 = vdPolyline2.GetNumSegments();
+			for (int i = 0; i < num4; i++)
+			{
+				if (i == num2)
+				{
+					vdSelection2.AddItem(figureAtSegmentIndex2);
+				}
+				else
+				{
+					vdSelection2.AddItem(vdPolyline2.GetSegmentAtIndex(i));
+				}
+			}
+			vdPolyline vdPolyline3 = new vdPolyline();
+			vdEntities vdEntities2 = vdPolyline3.JoinEntities(vdSelection2, 0.0001, isHatchValidated: false, use2dcompare: true);
+			if (vdEntities2.Count <= 0 || vdPolyline3.VertexList.Count <= 0)
+			{
+				return false;
+			}
+			VertexList = vdPolyline3.VertexList;
+			Update();
+			return true;
+		}
+
+		public bool HasBulges()
+		{
+			return VertexList.HasBulges();
+		}
+
+		public bool Is2D()
+		{
+			return VertexList.Is2D(Globals.DefaultCompareZEquality, ExtrusionVector);
+		}
+
+		/// <summary>
+		/// Signed area in the ECS plane; the sign gives the orientation that IsClockwise and the
+		/// boolean operations rely on. Splines and non-planar shapes use their sampled outline.
+		/// </summary>
+		public double Area(bool CheckSelfIntersect)
+		{
+			if (SPlineFlag != 0 || !Is2D())
+			{
+				return GetSamplePointsThis(0, 0.0).Area();
+			}
+			Matrix invertion = ECSMatrix.GetInvertion();
+			Vertexes v = (Vertexes)mVertexes.Clone();
+			if (Flag == VdConstPlineFlag.PlFlagCLOSE && !VertexList.Last().AreEqual(getStartPoint()))
+			{
+				v.Add(getStartPoint());
+			}
+			invertion.Transform(v);
+			return v.Area(CheckSelfIntersect);
+		}
+
+		public override double Area()
+		{
+			return Area(CheckSelfIntersect: true);
+		}
+
+		public gPoints SelfIntersectPoints()
+		{
+			gPoints gps = null;
+			if (VertexList.SelfIntersect(out gps) == 0)
+			{
+				return null;
+			}
+			return gps;
+		}
+
+		/// <summary>
+		/// Segment lengths use arcs only for planar polylines; otherwise bulges are ignored and
+		/// chords are measured. The closing segment counts only when Flag is closed.
+		/// </summary>
+		public override double Length()
+		{
+			if (SPlineFlag != 0)
+			{
+				return GetSamplePointsThis(0, 0.0).Length();
+			}
+			bool flag = Is2D();
+			Matrix invertion = ECSMatrix.GetInvertion();
+			Vertexes vertexes = (Vertexes)mVertexes.Clone();
+			invertion.Transform(vertexes);
+			double num = 0.0;
+			gPoint gPoint2 = default(gPoint);
+			double num2 = 0.0;
+			double num3 = 0.0;
+			double num4 = 0.0;
+			for (int i = 0; i < vertexes.Count; i++)
+			{
+				Vertex vertexItem = vertexes[i];
+				Vertex vertexItem2;
+				if (i == vertexes.Count - 1)
+				{
+					if (Flag != VdConstPlineFlag.PlFlagCLOSE)
+					{
+						continue;
+					}
+					vertexItem2 = vertexes[0];
+				}
+				else
+				{
+					vertexItem2 = vertexes[i + 1];
+				}
+				bool flag2 = false;
+				if (flag)
+				{
+					flag2 = Globals.Bulge2Arc(vertexItem, vertexItem2, out gPoint2, out num2, out num3, out num4);
+				}
+				if (!flag2)
+				{
+					num += vertexItem.Distance3D(vertexItem2);
+				}
+				else
+				{
+					num += num2 * Globals.FixAngle(num4 - num3);
+				}
+			}
+			return num;
+		}
+
+		public override double getFirstOffsetParam()
+		{
+			return 0.0;
+		}
+
+		public override double getStartParam()
+		{
+			return 0.0;
+		}
+
+		public override double getEndParam()
+		{
+			return Length();
+		}
+
+		public override gPoint getStartPoint()
+		{
+			if (mVertexes.Count == 0)
+			{
+				return null;
+			}
+			return new gPoint(mVertexes[0].VertexPoint);
+		}
+
+		public override gPoint getEndPoint()
+		{
+			if (mVertexes.Count == 0)
+			{
+				return null;
+			}
+			if (Flag == VdConstPlineFlag.PlFlagCLOSE)
+			{
+				return getStartPoint();
+			}
+			return new gPoint(mVertexes.Last().VertexPoint);
+		}
+
+		/// <summary>
+		/// The parameter of a polyline is its arc length from the start vertex. getDistAtParam,
+		/// getParamAtDist, getDistAtPoint and getPointAtDist are therefore identity mappings, and
+		/// getEndParam returns Length().
+		/// </summary>
+		public override double getDistAtParam(double param)
+		{
+			return param;
+		}
+
+		public override double getParamAtDist(double dist)
+		{
+			return dist;
+		}
+
+		public override double getDistAtPoint(gPoint pt)
+		{
+			return getParamAtPoint(pt);
+		}
+
+		public override gPoint getPointAtDist(double dist)
+		{
+			return getPointAtParam(dist);
+		}
+
+		/// <summary>
+		/// Resolves a distance along the curve to a point. Spline polylines are walked on a
+		/// 128-sample approximation; standard polylines walk the exploded segments and accumulate
+		/// their lengths until the segment containing param is found.
+		/// </summary>
+		public override gPoint getPointAtParam(double param)
+		{
+			if (!IsParamValid(param))
+			{
+				throw new vdGeneralException("Wrong input param.");
+			}
+			if (Globals.AreEqual(param, getStartParam(), Globals.DefaultLinearEquality))
+			{
+				return getStartPoint();
+			}
+			if (Globals.AreEqual(param, getEndParam(), Globals.DefaultLinearEquality))
+			{
+				return getEndPoint();
+			}
+			if (mVertexes.Count < 2)
+			{
+				return null;
+			}
+			if (SPlineFlag != 0)
+			{
+				gPoint gPoint2 = GetSamplePointsThis(128, 0.0).getPointAtDist3d(param);
+				return ECSMatrix.Transform(gPoint2);
+			}
+			CalculateEntities();
+			if (mEntities == null)
+			{
+				return null;
+			}
+			double num = 0.0;
+			double num2 = 0.0;
+			int num3 = 0;
+			foreach (vdCurve vdCurve2 in mEntities)
+			{
+				num2 = vdCurve2.Length();
+				if (num + num2 > param)
+				{
+					// An arc segment from a vertex with negative bulge runs in the opposite
+					// angular direction to the polyline, so the distance is measured from the
+					// arc's far end. For an arc of length 10 entered at accumulated distance 30,
+					// param 33 maps to 10 - 3 = 7 along the arc.
+					if (vdCurve2 is vdArc && mVertexes[num3].Bulge < 0.0)
+					{
+						return vdCurve2.getPointAtDist(num2 - (param - num));
+					}
+					return vdCurve2.getPointAtDist(param - num);
+				}
+				num += num2;
+				num3++;
+			}
+			// Reached when param lies past the summed segment length even though IsParamValid
+			// accepted it, for example on an open polyline whose last vertex adds no segment.
+			throw new vdGeneralException("Wrong input param.");
+		}
+
+		public override Vector getTangentAtPoint(gPoint pickPoint, out gPoint pointOnCurve)
+		{
+			pointOnCurve = getClosestPointTo(pickPoint);
+			if (pointOnCurve == null)
+			{
+				return null;
+			}
+			if (SPlineFlag != 0)
+			{
+				return null;
+			}
+			int num = SegmentIndexFromPoint(pointOnCurve, Globals.DefaultPointEquality);
+			if (num < 0)
+			{
+				return null;
+			}
+			vdCurve figureAtSegmentIndex = GetFigureAtSegmentIndex(num);
+			if (figureAtSegmentIndex == null)
+			{
+				return null;
+			}
+			return figureAtSegmentIndex.getTangentAtPoint(pickPoint, out pointOnCurve);
+		}
+
+		/// <summary>
+		/// Inverse of getPointAtParam. It throws rather than returning a sentinel when the point is
+		/// not on the curve, so callers such as getSubPoly and Break wrap it in try/catch.
+		/// </summary>
+		public override double getParamAtPoint(gPoint pt)
+		{
+			if (!PointOnCurve(pt, IsInECS: false))
+			{
+				throw new vdGeneralException("Wrong input param.");
+			}
+			if (SPlineFlag != 0)
+			{
+				gPoint pt2 = ECSMatrix.GetInvertion().Transform(pt);
+				double distAtPoint2d = GetSamplePointsThis(128, 0.0).getDistAtPoint2d(pt2);
+				if (!IsParamValid(distAtPoint2d))
+				{
+					throw new vdGeneralException("Wrong input param.");
+				}
+				return distAtPoint2d;
+			}
+			CalculateEntities();
+			if (mEntities == null)
+			{
+				return 0.0;
+			}
+			double num = 0.0;
+			int num2 = 0;
+			foreach (vdCurve vdCurve2 in mEntities)
+			{
+				if (vdCurve2.PointOnCurve(pt, IsInECS: false))
+				{
+					// Mirrors the reversed-arc handling in getPointAtParam so that both directions
+					// agree: the distance along a negative-bulge arc is counted from its end.
+					if (vdCurve2 is vdArc && mVertexes[num2].Bulge < 0.0)
+					{
+						num += vdCurve2.Length() - vdCurve2.getDistAtPoint(pt);
+					}
+					else
+					{
+						num += vdCurve2.getDistAtPoint(pt);
+					}
+					return num;
+				}
+				num += vdCurve2.Length();
+				num2++;
+			}
+			throw new vdGeneralException("Wrong input param.");
+		}
+
+		public override bool PointOnCurve(gPoint pt, bool IsInECS)
+		{
+			if (!IsInECS)
+			{
+				if (SPlineFlag != 0)
+				{
+					return GetSamplePointsThis(128, 0.0).PointOnThis2d(ECSMatrix.GetInvertion().Transform(pt));
+				}
+				CalculateEntities();
+				if (mEntities == null)
+				{
+					return false;
+				}
+				foreach (object mEntity in mEntities)
+				{
+					if (((vdCurve)mEntity).PointOnCurve(pt, IsInECS: false))
+					{
+						return true;
+					}
+				}
+				return false;
+			}
+			gPoint pt2 = ECSMatrix.Transform(pt);
+			return PointOnCurve(pt2, IsInECS: false);
+		}
+
+		/// <summary>
+		/// Splits the bulge of the arc segment containing param into the bulge before and after
+		/// that point. For a line segment both outputs stay zero and the call still succeeds.
+		/// </summary>
+		public bool BulgeAtParam(double param, out double bulge, out double PreviousBulge)
+		{
+			bulge = 0.0;
+			PreviousBulge = 0.0;
+			int num = SegmentIndexFromParam(param);
+			if (num == -1)
+			{
+				return false;
+			}
+			vdCurve figureAtSegmentIndex = GetFigureAtSegmentIndex(num);
+			if (figureAtSegmentIndex == null)
+			{
+				return false;
+			}
+			if (figureAtSegmentIndex is vdLine)
+			{
+				return true;
+			}
+			vdArc vdArc2 = figureAtSegmentIndex as vdArc;
+			if (vdArc2 == null)
+			{
+				return true;
+			}
+			gPoint pt = getPointAtParam(param);
+			gPoint vertexPoint = new gPoint(VertexList[num].VertexPoint);
+			gPoint a = figureAtSegmentIndex.getStartPoint();
+			Matrix invertion = vdArc2.ECSMatrix.GetInvertion();
+			gPoint center = invertion.Transform(vdArc2.Center);
+			pt = invertion.Transform(pt);
+			double angle = Globals.GetAngle(center, pt);
+			// When the exploded arc starts at the segment's vertex, the arc and the polyline run
+			// the same way. Otherwise the arc was built reversed, so the two halves swap and their
+			// bulges change sign.
+			if (a.AreEqual(vertexPoint, Globals.DefaultPointEquality))
+			{
+				PreviousBulge = Globals.Arc2Bulge(new gPoint(), vdArc2.Radius, vdArc2.StartAngle, angle);
+				bulge = Globals.Arc2Bulge(new gPoint(), vdArc2.Radius, angle, vdArc2.EndAngle);
+			}
+			else
+			{
+				bulge = Globals.Arc2Bulge(new gPoint(), vdArc2.Radius, vdArc2.StartAngle, angle);
+				bulge *= -1.0;
+				PreviousBulge = Globals.Arc2Bulge(new gPoint(), vdArc2.Radius, angle, vdArc2.EndAngle);
+				PreviousBulge *= -1.0;
+			}
+			return true;
+		}
+
+		/// <summary>
+		/// Returns the index of the segment that contains the given distance, or -1 for splines,
+		/// invalid params or an empty cache. A distance that equals a segment end within
+		/// DefaultLinearEquality belongs to the next segment, except at the very end of the last
+		/// segment, which still maps to the last index.
+		/// </summary>
+		public int SegmentIndexFromParam(double param)
+		{
+			if (SPlineFlag != 0)
+			{
+				return -1;
+			}
+			if (!IsParamValid(param))
+			{
+				return -1;
+			}
+			double num = getDistAtParam(param);
+			CalculateEntities();
+			if (mEntities == null)
+			{
+				return -1;
+			}
+			double num2 = 0.0;
+			double num3 = 0.0;
+			int num4 = 0;
+			foreach (object mEntity in mEntities)
+			{
+				num3 = ((vdCurve)mEntity).Length();
+				// Subtracting the tolerance makes a param sitting exactly on an interior vertex
+				// select the following segment; the first test keeps the end point of the whole
+				// curve from falling off the last segment.
+				if ((num4 == mEntities.Count - 1 && Globals.AreEqual(num2 + num3, num, Globals.DefaultLinearEquality)) || num2 + num3 - Globals.DefaultLinearEquality > num)
+				{
+					return num4;
+				}
+				num2 += num3;
+				num4++;
+			}
+			return -1;
+		}
+
+		/// <summary>
+		/// Splits the segment at param by inserting a vertex, keeping the arc shape: the original
+		/// vertex receives the bulge of the first sub-arc and the new vertex the bulge of the
+		/// second. Returns true without change when a vertex already exists at that point.
+		/// </summary>
+		public bool InsertPointAtParam(double param)
+		{
+			bool result = false;
+			if (!IsParamValid(param))
+			{
+				result = false;
+			}
+			else
+			{
+				int num = SegmentIndexFromParam(param);
+				if (num == -1)
+				{
+					result = false;
+				}
+				else
+				{
+					gPoint gPoint2 = getPointAtParam(param);
+					if (mVertexes.FindVertexPoint(gPoint2) != -1)
+					{
+						result = true;
+					}
+					else
+					{
+						double bulge = 0.0;
+						double PreviousBulge = 0.0;
+						if (!BulgeAtParam(param, out bulge, out PreviousBulge))
+						{
+							result = false;
+						}
+						else
+						{
+							// The bulge must be set before InsertVertex, because the index num
+							// still refers to the start vertex of the segment being split only
+							// until the new vertex is inserted after it.
+							VertexList[num].Bulge = PreviousBulge;
+							InsertVertex(num, new Vertex(gPoint2, bulge));
+							Update();
+							result = true;
+						}
+					}
+				}
+			}
+			return result;
+		}
+
+		/// <summary>
+		/// Removes the part between param1 and param2. On a closed outline with the pick point
+		/// outside that range, the curve is restarted at param2 and the complementary span is
+		/// removed instead.
+		/// </summary>
+		internal bool Trim(double param1, double param2, double ptparam, out vdFigure newEntity)
+		{
+			newEntity = null;
+			if (SPlineFlag != 0)
+			{
+				return false;
+			}
+			if (VertexList.Count < 2)
+			{
+				return false;
+			}
+			if (param1 > param2)
+			{
+				double num = param1;
+				param1 = param2;
+				param2 = num;
+			}
+			if (GetSamplePoints(0, 0.0).IsClosed())
+			{
+				if (ptparam < param1 || ptparam > param2)
+				{
+					if (InsertPointAtParam(param2) && SetStartVertex(getPointAtParam(param2)))
+					{
+						Update();
+						return BreakInternal(0.0, Length() - (param2 - param1), out newEntity);
+					}
+				}
+			}
+			return BreakInternal(param1, param2, out newEntity);
+		}
+
+		internal vdPolyline getSubPoly(gPoint p1, gPoint p2)
+		{
+			if (SPlineFlag != 0)
+			{
+				return null;
+			}
+			if (VertexList.Count < 2)
+			{
+				return null;
+			}
+			gPoint closestPointTo = getClosestPointTo(p1);
+			gPoint closestPointTo2 = getClosestPointTo(p2);
+			if (closestPointTo == null || closestPointTo2 == null)
+			{
+				return null;
+			}
+			double num = default(double);
+			double num2 = default(double);
+			try
+			{
+				num = getParamAtPoint(closestPointTo);
+				num2 = getParamAtPoint(closestPointTo2);
+				getStartParam();
+				getEndParam();
+			}
+			catch
+			{
+				return null;
+			}
+			if (num > num2)
+			{
+				double num3 = num;
+				num = num2;
+				num2 = num3;
+			}
+			return getSubPoly(num, num2);
+		}
+
+		/// <summary>
+		/// Returns a copy of the span between two clamped params, or null when that span has zero
+		/// length or a split point cannot be found.
+		/// </summary>
+		public vdPolyline getSubPoly(double param1, double param2)
+		{
+			double startParam = getStartParam();
+			double endParam = getEndParam();
+			param1 = Math.Min(Math.Max(startParam, param1), endParam);
+			param2 = Math.Min(Math.Max(startParam, param2), endParam);
+			if (param1 > param2)
+			{
+				double num = param1;
+				param1 = param2;
+				param2 = num;
+			}
+			gPoint startPoint = getStartPoint();
+			gPoint gPoint2 = getPointAtParam(param1 + getFirstOffsetParam());
+			gPoint pointAtParam = getPointAtParam(param2 + getFirstOffsetParam());
+			getEndPoint();
+			if (startPoint == null || gPoint2 == null)
+			{
+				return null;
+			}
+			vdPolyline vdPolyline2 = new vdPolyline();
+			vdPolyline2.MatchProperties(this, null);
+			if (vdPolyline2.Flag == VdConstPlineFlag.PlFlagCLOSE)
+			{
+				vdPolyline2.VertexList.Add(new Vertex(VertexList[0]));
+			}
+			vdPolyline2.Flag = VdConstPlineFlag.PlFlagOPEN;
+			vdPolyline2.Update();
+			double paramAtDist = param1 + getFirstOffsetParam();
+			double paramAtDist2 = param2 + getFirstOffsetParam();
+			if (!vdPolyline2.InsertPointAtParam(paramAtDist))
+			{
+				return null;
+			}
+			if (!vdPolyline2.InsertPointAtParam(paramAtDist2))
+			{
+				return null;
+			}
+			Vertexes vertexes = new Vertexes();
+			vertexes.AddRange(vdPolyline2.VertexList);
+			int startIndex = vertexes.FindVertexPoint(gPoint2);
+			int num2 = vertexes.FindVertexPoint(pointAtParam);
+			// On a closed list the end point equals the start vertex; a positive param2 that finds
+			// index 0 means the closing vertex.
+			if (param2 > 0.0 && num2 == 0 && vertexes.IsClosed())
+			{
+				num2 = vertexes.Count - 1;
+			}
+			if (startIndex == -1 || num2 == -1)
+			{
+				return null;
+			}
+			Vertexes vertexes2 = new Vertexes();
+			for (int num3 = startIndex; num3 <= num2; num3++)
+			{
+				vertexes2.Add(new Vertex(vertexes[num3]));
+			}
+			vdPolyline vdPolyline3 = new vdPolyline();
+			vdPolyline3.SetUnRegisterDocument(Document);
+			vdPolyline3.MatchProperties(this, null);
+			vdPolyline3.VertexList = vertexes2;
+			vdPolyline3.Flag = VdConstPlineFlag.PlFlagOPEN;
+			if (Globals.AreEqual(vdPolyline3.Length(), 0.0, Globals.DefaultLinearEquality))
+			{
+				return null;
+			}
+			return vdPolyline3;
+		}
+
+		/// <summary>
+		/// Computes start and end widths for each vertex of a piece cut from this polyline by
+		/// linear interpolation along the original segment. For widths 2 to 4 over a segment of
+		/// length 10, a cut at 5 starts at width 3. Vertices that cannot be located get -1.
+		/// </summary>
+		private DoubleArray FixedWidths(Vertexes v)
+		{
+			DoubleArray doubleArray = new DoubleArray();
+			if (!HasWidths())
+			{
+				return doubleArray;
+			}
+			for (int i = 0; i < v.Count; i++)
+			{
+				double num = -1.0;
+				double num2 = -1.0;
+				try
+				{
+					double paramAtPoint = getParamAtPoint(v[i]);
+					int num3 = SegmentIndexFromParam(paramAtPoint);
+					if (num3 >= 0)
+					{
+						double paramAtPoint2 = getParamAtPoint(VertexList[num3]);
+						double num4 = 0.0;
+						num4 = ((num3 != VertexList.Count - 1) ? getParamAtPoint(VertexList[num3 + 1]) : Length());
+						double num5 = Widths[num3 * 2];
+						double num6 = Widths[num3 * 2 + 1];
+						double num7 = (paramAtPoint - paramAtPoint2) * (num6 - num5) / (num4 - paramAtPoint2);
+						num = num5 + num7;
+						num2 = num6;
+						if (num7 > Globals.DefaultLinearEquality && doubleArray.Count > 0)
+						{
+							doubleArray[doubleArray.Count - 1] -= num6 - num5 - num7;
+						}
+					}
+				}
+				catch
+				{
+				}
+				doubleArray.Add(num);
+				doubleArray.Add(num2);
+			}
+			return doubleArray;
+		}
+
+		internal bool BreakInternal(double param1, double param2, out vdFigure newEntity)
+		{
+			return BreakInternal(param1, param2, out newEntity, JoinPoints: true);
+		}
+
+		/// <summary>
+		/// Breaks the polyline between two params, all in one undo group. On a closed shape whose
+		/// start meets the end, the two remaining pieces are joined into one open polyline.
+		/// Otherwise this object keeps the first piece and a new polyline for the second is added
+		/// to the owner's entities. A zero-length result marks this object deleted.
+		/// </summary>
+		internal bool BreakInternal(double param1, double param2, out vdFigure newEntity, bool JoinPoints)
+		{
+			newEntity = null;
+			bool result = false;
+			gPoint startPoint = getStartPoint();
+			gPoint gPoint2 = getPointAtParam(param1 + getFirstOffsetParam());
+			gPoint pointAtParam = getPointAtParam(param2 + getFirstOffsetParam());
+			getEndPoint();
+			if (startPoint == null || gPoint2 == null)
+			{
+				return false;
+			}
+			if (Document != null)
+			{
+				Document.UndoHistory.StoreUndoGroup(enabled: true);
+			}
+			vdPolyline vdPolyline2 = new vdPolyline();
+			vdPolyline2.MatchProperties(this, null);
+			if (vdPolyline2.Flag == VdConstPlineFlag.PlFlagCLOSE)
+			{
+				vdPolyline2.VertexList.Add(new Vertex(VertexList[0]));
+			}
+			vdPolyline2.Flag = VdConstPlineFlag.PlFlagOPEN;
+			vdPolyline2.Update();
+			double defaultPointEquality = Globals.DefaultPointEquality;
+			// Vertex matching during the break uses the break tolerance; the previous point
+			// equality is restored before returning.
+			Globals.DefaultPointEquality = Globals.DefaultBreakEquality;
+			if (vdPolyline2.InsertPointAtParam(param1 + getFirstOffsetParam()) && vdPolyline2.InsertPointAtParam(param2 + getFirstOffsetParam()))
+			{
+				Vertexes vertexes = new Vertexes();
+				vertexes.AddRange(vdPolyline2.VertexList);
+				int num = vertexes.FindVertexPoint(gPoint2);
+				int num2 = vertexes.FindVertexPoint(pointAtParam);
+				if (num != -1 && num2 != -1)
+				{
+					Vertexes vertexes2 = new Vertexes();
+					Vertexes vertexes3 = new Vertexes();
+					for (int i = 0; i <= num; i++)
+					{
+						vertexes2.Add(new Vertex(vertexes[i]));
+					}
+					for (int i = num2; i < vertexes.Count; i++)
+					{
+						vertexes3.Add(new Vertex(vertexes[i]));
+					}
+					Vertexes vertexes4 = null;
+					if (JoinPoints && Globals.AreEqualPoint(vertexes2[0], vertexes3.Last()))
+					{
+						vertexes2.Reverse();
+						vertexes3.Reverse();
+						vertexes4 = Vertexes.Join(vertexes2, vertexes3);
+						if (Globals.AreEqualLength(param1, param2))
+						{
+							vertexes4.RemoveAt(num2);
+						}
+						vertexes4.Reverse();
+					}
+					if (vertexes4 != null)
+					{
+						Widths = FixedWidths(vertexes4);
+						VertexList = vertexes4;
+						Flag = VdConstPlineFlag.PlFlagOPEN;
+						Update();
+					}
+					else
+					{
+						DoubleArray doubleArray = FixedWidths(vertexes2);
+						DoubleArray doubleArray2 = FixedWidths(vertexes3);
+						VertexList = vertexes2;
+						Widths = doubleArray;
+						Flag = VdConstPlineFlag.PlFlagOPEN;
+						Update();
+						vdEntities vdEntities2 = Owner as vdEntities;
+						vdPolyline vdPolyline3 = new vdPolyline();
+						vdPolyline3.SetUnRegisterDocument(Document);
+						vdPolyline3.MatchProperties(this, null);
+						vdPolyline3.VertexList = vertexes3;
+						vdPolyline3.Widths = doubleArray2;
+						newEntity = vdPolyline3;
+						if (Globals.AreEqual(vdPolyline3.Length(), 0.0, Globals.DefaultLinearEquality))
+						{
+							newEntity = null;
+						}
+						if (vdEntities2 != null && newEntity != null)
+						{
+							vdEntities2.AddItem(newEntity);
+						}
+					}
+					if (Globals.AreEqual(Length(), 0.0, Globals.DefaultLinearEquality))
+					{
+						Deleted = true;
+					}
+					result = true;
+				}
+			}
+			Globals.DefaultPointEquality = defaultPointEquality;
+			if (Document != null)
+			{
+				Document.UndoHistory.StoreUndoGroup(enabled: false);
+			}
+			return result;
+		}
+
+		public override bool Split(gPoint point, vdSelection newEntities)
+		{
+			if (Globals.AreEqualPoint(getStartPoint(), point))
+			{
+				return false;
+			}
+			if (Globals.AreEqualPoint(getEndPoint(), point))
+			{
+				return false;
+			}
+			if (!PointOnCurve(point, IsInECS: false))
+			{
+				return false;
+			}
+			vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
+			newEntities.AddItem(vdPolyline2.getSubPoly(getStartPoint(), point));
+			newEntities.AddItem(vdPolyline2.getSubPoly(getParamAtPoint(point), Length()));
+			return newEntities.Count > 0;
+		}
+
+		/// <summary>
+		/// Returns the vertex lists obtained by splitting at the points closest to pts, sorted by
+		/// distance and with duplicates removed. Null means fewer than two pieces. On a closed
+		/// outline the first and last pieces are rejoined, because the start vertex is not a real
+		/// split.
+		/// </summary>
+		public vdArray<Vertexes> SplitPolylineWithPoints(gPoints pts)
+		{
+			if (SPlineFlag != 0)
+			{
+				return null;
+			}
+			if (VertexList.Count < 2)
+			{
+				return null;
+			}
+			DoubleArray doubleArray = new DoubleArray();
+			gPoints gPoints2 = new gPoints();
+			foreach (gPoint pt in pts)
+			{
+				gPoint closestPointTo = getClosestPointTo(pt);
+				if (!(closestPointTo == null))
+				{
+					gPoints2.Add(closestPointTo);
+					doubleArray.Add(getParamAtPoint(closestPointTo));
+				}
+			}
+			double num = 0.0;
+			double num2 = 0.0;
+			for (int i = 0; i < gPoints2.Count; i++)
+			{
+				num = doubleArray[i];
+				for (int j = i + 1; j < gPoints2.Count; j++)
+				{
+					num2 = doubleArray[j];
+					if (num > num2)
+					{
+						gPoint gPoint2 = gPoints2[i];
+						gPoints2[i] = gPoints2[j];
+						gPoints2[j] = gPoint2;
+						double num5 = doubleArray[i];
+						doubleArray[i] = doubleArray[j];
+						doubleArray[j] = num5;
+						num = num2;
+					}
+				}
+			}
+			gPoints gPoints3 = new gPoints();
+			DoubleArray doubleArray2 = new DoubleArray();
+			int num6 = 0;
+			gPoints3.Add(gPoints2[0]);
+			doubleArray2.Add(doubleArray[0]);
+			for (int i = 1; i < doubleArray.Count; i++)
+			{
+				if (Globals.AreEqual(doubleArray2[num6], doubleArray[i], Globals.DefaultPointEquality))
+				{
+					continue;
+				}
+				gPoints3.Add(gPoints2[i]);
+				doubleArray2.Add(doubleArray[i]);
+				num6++;
+			}
+			if (gPoints3.Count < 1)
+			{
+				return null;
+			}
+			vdPolyline vdPolyline2 = (vdPolyline)Clone(null);
+			if (vdPolyline2.Flag == VdConstPlineFlag.PlFlagCLOSE)
+			{
+				vdPolyline2.VertexList.makeClosed();
+			}
+			vdPolyline2.Flag = VdConstPlineFlag.PlFlagOPEN;
+			vdPolyline2.VertexList.RemoveEqualPoints();
+			for (int i = 0; i < doubleArray2.Count; i++)
+			{
+				vdPolyline2.InsertPointAtParam(doubleArray2[i]);
+			}
+			Int32Array int32Array = new Int32Array();
+			int32Array.Add((object)0);
+			for (int i = 0; i < doubleArray2.Count; i++)
+			{
+				int num10 = vdPolyline2.SegmentIndexFromParam(doubleArray2[i]);
+				if (num10 >= 0)
+				{
+					int32Array.Add((object)num10);
+				}
+			}
+			int32Array.Add((object)(vdPolyline2.VertexList.Count - 1));
+			if (int32Array.Count < 3)
+			{
+				return null;
+			}
+			vdArray<Vertexes> vdArray2 = new vdArray<Vertexes>();
+			for (int i = 0; i < int32Array.Count - 1; i++)
+			{
+				if (int32Array[i] == int32Array[i + 1])
+				{
+					continue;
+				}
+				Vertexes vertexes = new Vertexes();
+				for (int j = int32Array[i]; j <= int32Array[i + 1]; j++)
+				{
+					vertexes.Add(new Vertex(vdPolyline2.VertexList[j]));
+				}
+				vdArray2.AddItem(vertexes);
+			}
+			if (vdArray2.Count < 2)
+			{
+				return null;
+			}
+			if (vdPolyline2.VertexList.IsClosed())
+			{
+				vdArray2[0] = Vertexes.Join(vdArray2[0], vdArray2[vdArray2.Count - 1]);
+				vdArray2.RemoveLast();
+			}
+			return vdArray2;
+		}
+
+		public override bool Break(gPoint p1, gPoint p2, out vdFigure newEntity)
+		{
+			newEntity = null;
+			if (SPlineFlag != 0)
+			{
+				return false;
+			}
+			if (VertexList.Count < 2)
+			{
+				return false;
+			}
+			gPoint closestPointTo = getClosestPointTo(p1);
+			gPoint closestPointTo2 = getClosestPointTo(p2);
+			if (closestPointTo == null || closestPointTo2 == null)
+			{
+				return false;
+			}
+			double num;
+			double num2;
+			try
+			{
+				num = getParamAtPoint(closestPointTo);
+				num2 = getParamAtPoint(closestPointTo2);
+				getStartParam();
+				getEndParam();
+			}
+			catch
+			{
+				return false;
+			}
+			if (num > num2)
+			{
+				double num3 = num;
+				num = num2;
+				num2 = num3;
+			}
+			return BreakInternal(num, num2, out newEntity);
+		}
+
+		internal int GetNumOfSubEntities(bool removeZeroLengthCurves)
+		{
+			CalculateEntities();
+			if (!removeZeroLengthCurves)
+			{
+				return mEntities.Count;
+			}
+			int num = 0;
+			foreach (object mEntity in mEntities)
+			{
+				vdCurve vdCurve2 = ((vdFigure)mEntity) as vdCurve;
+				if (vdCurve2 != null && !Globals.AreEqualLength(vdCurve2.Length(), 0.0))
+				{
+					num++;
+				}
+			}
+			return num;
+		}
+
+		/// <summary>
+		/// Lazily builds the segment cache without hatch explosion. The cache stays until Update
+		/// clears it, so callers that edit mVertexes directly must call Update before querying
+		/// segments again.
+		/// </summary>
+		private void CalculateEntities()
+		{
+			if (mEntities == null)
+			{
+				mEntities = InternalExplode(exlodeHatch: false);
+			}
+		}
+
+		public override void MatchProperties(vdPrimary _from, vdDocument thisdocument)
+		{
+			if ((object)this == (object)_from)
+			{
+				return;
+			}
+			base.MatchProperties(_from, thisdocument);
+			IvdHatchFigure vdHatchFigure = _from as IvdHatchFigure;
+			if (vdHatchFigure != null)
+			{
+				HatchProperties = vdHatchFigure.HatchProperties;
+			}
+			vdPolyline vdPolyline2 = _from as vdPolyline;
+			if (vdPolyline2 != null)
+			{
+				VertexList = vdPolyline2.VertexList;
+				if (vdPolyline2.mWeights != null)
+				{
+					Weights = vdPolyline2.Weights;
+				}
+				else
+				{
+					Weights = null;
+				}
+				if (vdPolyline2.mKnots != null)
+				{
+					Knots = vdPolyline2.Knots;
+				}
+				else
+				{
+					Knots = null;
+				}
+				if (vdPolyline2.mWidths != null)
+				{
+					Widths = vdPolyline2.Widths;
+				}
+				else
+				{
+					Widths = null;
+				}
+				SPlineFlag = vdPolyline2.SPlineFlag;
+				Flag = vdPolyline2.Flag;
+				StartTangent = vdPolyline2.StartTangent;
+				EndTangent = vdPolyline2.EndTangent;
+				mSamplePoints = new gPoints();
+				mSamplePoints.AddRange(vdPolyline2.mSamplePoints);
+				if (mSamplePoints.Count == 0)
+				{
+					mSamplePoints = null;
+				}
+				PLineDrawFlag = vdPolyline2.PLineDrawFlag;
+			}
+		}
+
+		/// <summary>
+		/// Moves grip points. When all grips move, the whole shape is translated. Otherwise vertex
+		/// grips move their vertices and adjust adjacent arc bulges so the arc keeps passing
+		/// through its midpoint, while mid-segment grips reshape an arc or, on a line, move both
+		/// end vertices by a recursive call.
+		/// </summary>
+		public override void MoveGripPointsAt(Int32Array Indexes, double dx, double dy, double dz)
+		{
+			if (Indexes == null || Indexes.Count == 0 || (dx == 0.0 && dy == 0.0 && dz == 0.0) || RaiseOnMoveGripPointsAt(Indexes, dx, dy, dz))
+			{
+				return;
+			}
+			// The grip cache is rebuilt if its size no longer matches the current vertex and bulge
+			// layout, because indexes refer to that layout.
+			if (mGipPoints != null && mGipPoints.Count != GetValidGripPointsItems())
+			{
+				mGipPoints = null;
+			}
+			gPoints gripPoints = GetGripPoints();
+			if (Indexes.Count == gripPoints.Count)
+			{
+				Matrix matrix = new Matrix();
+				matrix.TranslateMatrix(dx, dy, dz);
+				Transformby(matrix);
+			}
+			else
+			{
+				vdArc vdArc2 = null;
+				Vertexes vertexes = VertexList.Clone() as Vertexes;
+				bool flag = false;
+				foreach (int index in Indexes)
+				{
+					if (index < VertexList.Count)
+					{
+						vertexes[index].x += dx;
+						vertexes[index].y += dy;
+						vertexes[index].z += dz;
+					}
+					else if (Indexes.Count > 1)
+					{
+						flag = true;
+					}
+				}
+				Update();
+				bool flag2 = false;
+				foreach (int index2 in Indexes)
+				{
+					mEntities = InternalExplode(exlodeHatch: false, vertexes);
+					if (index2 < VertexList.Count)
+					{
+						if (mEntities != null && SPlineFlag == VdConstSplineFlag.SFlagSTANDARD)
+						{
+							if (index2 < mEntities.Count)
+							{
+								vdArc2 = (mEntities[index2] as vdArc);
+							}
+							flag2 = (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == mEntities.Count - 1 && !Indexes.Contains(0));
+							if (vdArc2 != null && flag2)
+							{
+								gPoint pointAtDist = vdArc2.getPointAtDist(vdArc2.Length() / 2.0);
+								gPoint pt2 = new gPoint(vertexes[index2]);
+								gPoint pt3;
+								if (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == mEntities.Count - 1)
+								{
+									pt3 = new gPoint(vertexes[0]);
+								}
+								else if (index2 < VertexList.Count - 1)
+								{
+									pt3 = new gPoint(vertexes[index2 + 1]);
+								}
+								else
+								{
+									pt3 = new gPoint(vertexes[index2]);
+								}
+								gPoint Center2 = null;
+								double Radius2 = 0.0;
+								double StartAngle2 = 0.0;
+								double EndAngle2 = 0.0;
+								double bulge2 = 0.0;
+								if (Globals.ArcFrom3Points(pt2, pt3, pointAtDist, out Center2, out Radius2, out StartAngle2, out EndAngle2))
+								{
+									bulge2 = Globals.Arc2Bulge(Center2, Radius2, StartAngle2, EndAngle2);
+								}
+								if (!pt2.AreEqual(Center2.Polar(StartAngle2, Radius2), Globals.DefaultPointEquality))
+								{
+									bulge2 *= -1.0;
+								}
+								vertexes[index2].Bulge = bulge2;
+							}
+							vdArc2 = null;
+							if (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == 0)
+							{
+								vdArc2 = (mEntities[mEntities.Count - 1] as vdArc);
+							}
+							else if (index2 > 0 && index2 < mEntities.Count)
+							{
+								vdArc2 = (mEntities[index2 - 1] as vdArc);
+							}
+							flag2 = (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == 0 && !Indexes.Contains(VertexList.Count - 1));
+							if (vdArc2 != null && flag2)
+							{
+								gPoint pointAtDist2 = vdArc2.getPointAtDist(vdArc2.Length() / 2.0);
+								gPoint pt4;
+								if (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == 0)
+								{
+									pt4 = new gPoint(vertexes[VertexList.Count - 1]);
+								}
+								else
+								{
+									pt4 = new gPoint(vertexes[index2 - 1]);
+								}
+								gPoint pt5 = new gPoint(vertexes[index2]);
+								gPoint Center3 = null;
+								double Radius3 = 0.0;
+								double StartAngle3 = 0.0;
+								double EndAngle3 = 0.0;
+								double bulge3 = 0.0;
+								if (Globals.ArcFrom3Points(pt4, pt5, pointAtDist2, out Center3, out Radius3, out StartAngle3, out EndAngle3))
+								{
+									bulge3 = Globals.Arc2Bulge(Center3, Radius3, StartAngle3, EndAngle3);
+								}
+								if (!pt4.AreEqual(Center3.Polar(StartAngle3, Radius3), Globals.DefaultPointEquality))
+								{
+									bulge3 *= -1.0;
+								}
+								if (double.IsNaN(bulge3))
+								{
+									bulge3 = 0.0;
+								}
+								if (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == 0)
+								{
+									vertexes[VertexList.Count - 1].Bulge = bulge3;
+								}
+								else
+								{
+									vertexes[index2 - 1].Bulge = bulge3;
+								}
+							}
+						}
+					}
+					else if (!flag)
+					{
+						if (mEntities == null)
+						{
+							mEntities = InternalExplode(exlodeHatch: false, vertexes);
+						}
+						gripPoints = GetGripPoints();
+						int index3 = -1;
+						gPoint pt = new gPoint(gripPoints[index2]);
+						pt.x += dx;
+						pt.y += dy;
+						pt.z += dz;
+						if (index2 < gripPoints.Count)
+						{
+							index3 = SegmentIndexFromPoint(gripPoints[index2], 1E-06);
+						}
+						if (index3 == -1)
+						{
+							continue;
+						}
+						vdArc2 = (mEntities[index3] as vdArc);
+						if (vdArc2 != null)
+						{
+							gPoint Center = null;
+							double Radius = 0.0;
+							double StartAngle = 0.0;
+							double EndAngle = 0.0;
+							double bulge = 0.0;
+							if (Globals.ArcFrom3Points(vdArc2.getStartPoint(), vdArc2.getEndPoint(), pt, out Center, out Radius, out StartAngle, out EndAngle))
+							{
+								bulge = Globals.Arc2Bulge(Center, Radius, StartAngle, EndAngle);
+							}
+							if (!((gPoint)vertexes[index3]).AreEqual(Center.Polar(StartAngle, Radius), Globals.DefaultPointEquality))
+							{
+								bulge *= -1.0;
+							}
+							if (double.IsNaN(bulge))
+							{
+								bulge = 0.0;
+							}
+							vertexes[index3].Bulge = bulge;
+							continue;
+						}
+						Int32Array int32Array = new Int32Array();
+						int32Array.AddItem(index3);
+						int num = index3 + 1;
+						if (num >= VertexList.Count)
+						{
+							num = 0;
+						}
+						int32Array.AddItem(num);
+						MoveGripPointsAt(int32Array, dx, dy, dz);
+						return;
+					}
+				}
+				VertexList = vertexes;
+			}
+			Update();
+		}
+
+		/// <summary>
+		/// Counts the grips: one per vertex, plus one per arc segment and, when middle grips are
+		/// enabled, one per straight segment. The counting must match GetGripPoints.
+		/// </summary>
+		internal override int GetValidGripPointsItems()
+		{
+			int num = VertexList.Count;
+			if (SPlineFlag != 0)
+			{
+				return num;
+			}
+			bool flag = Is2D();
+			bool flag2 = HasBulges();
+			if (!flag && flag2)
+			{
+				return num;
+			}
+			for (int i = 0; i < VertexList.Count; i++)
+			{
+				Vertex vertex = new Vertex(VertexList[i]);
+				Vertex vertex2;
+				if (i == VertexList.Count - 1)
+				{
+					if (Flag != VdConstPlineFlag.PlFlagCLOSE)
+					{
+						continue;
+					}
+					vertex2 = new Vertex(VertexList[0]);
+				}
+				else
+				{
+					vertex2 = new Vertex(VertexList[i + 1]);
+				}
+				bool flag3 = false;
+				if (flag && !Globals.AreEqual(vertex.Bulge, 0.0, Globals.DefaultBulgeEquality) && !Globals.AreEqual(vertex.Distance2D(vertex2), 0.0, Globals.DefaultBulgeEquality))
+				{
+					flag3 = true;
+				}
+				if (!flag3)
+				{
+					if (Document != null && Document.GlobalRenderProperties != null && Document.GlobalRenderProperties.EnableMiddleGripForPolylines)
+					{
+						num++;
+					}
+				}
+				else
+				{
+					num++;
+				}
+			}
+			return num;
+		}
+
+		public override gPoints GetGripPoints()
+		{
+			if (mGipPoints != null)
+			{
+				return mGipPoints;
+			}
+			mGipPoints = new gPoints();
+			if (RaiseOnGetGripPoints(mGipPoints))
+			{
+				return mGipPoints;
+			}
+			foreach (Vertex item in (IEnumerable)VertexList)
+			{
+				mGipPoints.Add(new gPoint(item.VertexPoint));
+			}
+			if (SPlineFlag != 0)
+			{
+				return mGipPoints;
+			}
+			bool flag = Is2D();
+			bool flag2 = HasBulges();
+			if (!flag && flag2)
+			{
+				return mGipPoints;
+			}
+			Matrix invertion = ECSMatrix.GetInvertion();
+			gPoint pt = new gPoint();
+			double Radius = 0.0;
+			double StartAngle = 0.0;
+			double EndAngle = 0.0;
+			for (int i = 0; i < VertexList.Count; i++)
+			{
+				Vertex vertex = new Vertex(VertexList[i]);
+				Vertex vertex2;
+				if (i == VertexList.Count - 1)
+				{
+					if (Flag != VdConstPlineFlag.PlFlagCLOSE)
+					{
+						continue;
+					}
+					vertex2 = new Vertex(VertexList[0]);
+				}
+				else
+				{
+					vertex2 = new Vertex(VertexList[i + 1]);
+				}
+				vertex = invertion.Transform(vertex);
+				vertex2 = invertion.Transform(vertex2);
+				bool flag3 = false;
+				if (flag)
+				{
+					flag3 = Globals.Bulge2Arc(vertex, vertex2, out pt, out Radius, out StartAngle, out EndAngle);
+				}
+				if (!flag3)
+				{
+					if (Document != null && Document.GlobalRenderProperties != null && Document.GlobalRenderProperties.EnableMiddleGripForPolylines)
+					{
+						mGipPoints.Add(ECSMatrix.Transform(gPoint.MidPoint(vertex, vertex2)));
+					}
+				}
+				else
+				{
+					mGipPoints.Add(ECSMatrix.Transform(gPoint.Polar(pt, StartAngle + Globals.FixAngle(EndAngle - StartAngle) / 2.0, Radius)));
+				}
+			}
+			return mGipPoints;
+		}
+
+		internal override bool SetDocument(vdDocument document, bool isDocumentUnregister)
+		{
+			if (!base.SetDocument(document, isDocumentUnregister))
+			{
+				return false;
+			}
+			if (mHatchProperties != null)
+			{
+				mHatchProperties.SetDocument(document, isDocumentUnregister);
+			}
+			return true;
+		}
+
+		public override void InitializeProperties()
+		{
+			VertexList.RemoveAll();
+			mSplineFlag = VdConstSplineFlag.SFlagSTANDARD;
+			mFlag = VdConstPlineFlag.PlFlagOPEN;
+			mWeights = null;
+			mWidths = null;
+			mKnots = null;
+			mHatchProperties = null;
+			mStartTangent = null;
+			mEndTangent = null;
+			mPLineDrawFlag = PLineDrawFlags.Default;
+			base.InitializeProperties();
+		}
+
+		internal override bool InternalsetDocumentDefaults()
+		{
+			if (!base.InternalsetDocumentDefaults())
+			{
+				return false;
+			}
+			if (Document.ActiveHatchProperties.FillMode != 0)
+			{
+				HatchProperties = Document.ActiveHatchProperties;
+			}
+			return true;
+		}
+
+		public override void InternalSetOwner(vdBaseObject owner)
+		{
+			base.InternalSetOwner(owner);
+			vdBaseObject owner2 = (owner != null) ? this : null;
+			if (mHatchProperties != null)
+			{
+				mHatchProperties.InternalSetOwner(owner2);
+			}
+		}
+
+		public override string ToString()
+		{
+			return GlobalizedDictionary.Dictionary[GetType().Name];
+		}
+
+		/// <summary>
+		/// Samples the bulge outline in ECS. SegmentPoints records, for each sample, the index of
+		/// the vertex that starts its segment. Arcs are sampled with a resolution derived from
+		/// radius and sweep unless an explicit resolution without pixel size is given.
+		/// </summary>
+		internal gPoints GetBulgeSamplePoints(int curveResolution, double pixelSize)
+		{
+			int spliCtRes = curveResolution;
+			double pizelSize = pixelSize;
+			if (curveResolution == 0 || pixelSize == 0.0)
+			{
+				spliCtRes = 500;
+				pizelSize = 1.0;
+				if (Document != null)
+				{
+					spliCtRes = Document.ActiveLayOut.CurveResolution;
+					pizelSize = Document.ActivePureDrawEntities.CurveResPixelSize;
+				}
+			}
+			Matrix invertion = ECSMatrix.GetInvertion();
+			gPoints gPoints2 = new gPoints();
+			gPoint pointOnCurve = new gPoint();
+			double Radius = 0.0;
+			double StartAngle = 0.0;
+			double EndAngle = 0.0;
+			Matrix matrix = new Matrix();
+			gPoints2 = new gPoints();
+			gPoints2.SegmentPoints = new Int32Array();
+			Vertex vertex = null;
+			Vertex vertex2 = null;
+			int item = VertexList.Count - 1;
+			for (int i = 0; i < VertexList.Count; i++)
+			{
+				vertex = invertion.Transform(VertexList[i]);
+				if (i == VertexList.Count - 1)
+				{
+					if (Flag != VdConstPlineFlag.PlFlagCLOSE)
+					{
+						break;
+					}
+					vertex2 = invertion.Transform(VertexList[0]);
+					item = 0;
+				}
+				else
+				{
+					vertex2 = invertion.Transform(VertexList[i + 1]);
+					item = i + 1;
+				}
+				if (!grBulgePline.bulge2Arc(vertex, vertex2, ref pointOnCurve, ref Radius, ref StartAngle, ref EndAngle))
+				{
+					gPoints2.SegmentPoints.AddItem(i);
+					gPoints2.Add(new gPoint(vertex));
+					continue;
+				}
+				int num;
+				if (pixelSize == 0.0 && curveResolution > 0)
+				{
+					num = curveResolution;
+				}
+				else
+				{
+					num = Globals.getArcNumSegments(spliCtRes, pizelSize, Radius, EndAngle - StartAngle);
+				}
+				gPoints gPoints3 = Globals.GetArcSamplePoints(num, Radius, StartAngle, EndAngle);
+				gPoints3.Add(gPoint.Polar(new gPoint(), EndAngle, Radius));
+				// Negative bulges run clockwise, so the counter-clockwise samples are reversed to
+				// follow the vertex order.
+				if (VertexList[i].Bulge < 0.0)
+				{
+					gPoints3.Reverse();
+				}
+				matrix.IdentityMatrix();
+				matrix.TranslateMatrix(pointOnCurve.x, pointOnCurve.y, pointOnCurve.z);
+				for (int j = 0; j < gPoints3.Count - 1; j++)
+				{
+					gPoints2.SegmentPoints.AddItem(i);
+					gPoints2.Add(matrix.Transform(gPoints3[j]));
+				}
+			}
+			if (vertex2 != null)
+			{
+				gPoints2.SegmentPoints.AddItem(item);
+				gPoints2.Add(new gPoint(vertex2));
+			}
+			return gPoints2;
+		}
+
+		internal gPoints GetSamplePoints(int curveResolution, double pixelSize, Vertexes verts)
+		{
+			if (SPlineFlag == VdConstSplineFlag.SFlagSTANDARD)
+			{
+				return GetBulgeSamplePoints(curveResolution, pixelSize);
+			}
+			Matrix matrix = new Matrix(ECSMatrix);
+			matrix.Invert();
+			grSPline grSPline2 = new grSPline();
+			grSPline2._Vertexes.AddRange(VertexList);
+			grSPline2.mWeights = mWeights;
+			grSPline2.mKnots = mKnots;
+			if ((object)StartTangent != (object)null)
+			{
+				grSPline2.startTangent = new Vector(StartTangent);
+			}
+			if ((object)EndTangent != (object)null)
+			{
+				grSPline2.endTangent = new Vector(EndTangent);
+			}
+			matrix.Transform(grSPline2._Vertexes);
+			if ((object)grSPline2.startTangent != (object)null)
+			{
+				matrix.TransformVector(grSPline2.startTangent, false);
+			}
+			if ((object)grSPline2.endTangent != (object)null)
+			{
+				matrix.TransformVector(grSPline2.endTangent, false);
+			}
+			grSPline2._isclosed = (Flag == VdConstPlineFlag.PlFlagCLOSE);
+			grSPline2.mSplineFlag = (grSPline.SplineFlag)SPlineFlag;
+			gPoints gPoints2 = new gPoints();
+			if (!(pixelSize == 0.0 && curveResolution > 0))
+			{
+				curveResolution = 500;
+				pixelSize = 1.0;
+				if (Document != null)
+				{
+					curveResolution = Document.ActiveLayOut.CurveResolution;
+					pixelSize = Document.ActivePureDrawEntities.CurveResPixelSize;
+				}
+			}
+			gPoints2.AddRange(grSPline2.GetSamplePoints(curveResolution, pixelSize));
+			gPoints2.RemoveEqualPoints();
+			return gPoints2;
+		}
+
+		public override gPoints GetSamplePoints(int curveResolution, double pixelSize)
+		{
+			return GetSamplePoints(curveResolution, pixelSize, VertexList);
+		}
+
+		public bool AppendVertex(Vertex point)
+		{
+			if (point == null)
+			{
+				return false;
+			}
+			VertexList.Add((Vertex)point.Clone());
+			Update();
+			return true;
+		}
+
+		public void InsertVertex(int IndexAfter, Vertex vertex)
+		{
+			if (vertex != null && IndexAfter >= 0 && IndexAfter < VertexList.Count)
+			{
+				VertexList.InsertAt(IndexAfter + 1, (Vertex)vertex.Clone());
+				Update();
+				return;
+			}
+			throw new vdGeneralException("wrong input value.");
+		}
+
+		public int SegmentIndexFromPoint(gPoint point, double equality)
+		{
+			gPoint closestPointTo = getClosestPointTo(point);
+			if (closestPointTo == null)
+			{
+				return -1;
+			}
+			double paramAtPoint = getParamAtPoint(closestPointTo);
+			return SegmentIndexFromParam(paramAtPoint);
+		}
+
+		/// <summary>
+		/// For standard polylines the snap limit is raised to the vertex count plus 5 so that every
+		/// segment is tested, then restored.
+		/// </summary>
+		public override gPoint getClosestPointTo(gPoint givenPoint)
+		{
+			if (SPlineFlag == VdConstSplineFlag.SFlagSTANDARD)
+			{
+				int maximumOsnaps = OsnapPoints.DefaultMaximumOsnaps;
+				OsnapPoints.DefaultMaximumOsnaps = VertexList.Count + 5;
+				gPoint result = base.getClosestPointTo(givenPoint);
+				OsnapPoints.DefaultMaximumOsnaps = maximumOsnaps;
+				return result;
+			}
+			if (PointOnCurve(givenPoint, IsInECS: false))
+			{
+				return new gPoint(givenPoint);
+			}
+			Region region = new Region(GetSamplePointsThis(128, 0.0));
+			Matrix invertion = ECSMatrix.GetInvertion();
+			gPoint gPoint2 = region.getClosestPointTo(invertion.Transform(givenPoint), true);
+			if (gPoint2 != null)
+			{
+				gPoint2 = ECSMatrix.Transform(gPoint2);
+			}
+			return gPoint2;
+		}
+
+		public override bool getOsnapPoints(Matrix object2viewcs, OsnapMode mode, gPoint pickPoi, gPoint LastPoi, int SegCount, OsnapPoints osnaps)
+		{
+			if (mode == OsnapMode.NONE)
+			{
+				return false;
+			}
+			int count = osnaps.Count;
+			if (mode == OsnapMode.GEOCENTER)
+			{
+				if (Flag != VdConstPlineFlag.PlFlagCLOSE && !VertexList.IsClosed())
+				{
+					return false;
+				}
+				if (VertexList.Count < 3)
+				{
+					return false;
+				}
+				if (!Is2D())
+				{
+					return false;
+				}
+				int num = 128;
+				gPoints gPoints2 = GetSamplePoints(num, 0.0);
+				ECSMatrix.Transform(gPoints2);
+				gPoint gPoint2 = gPoints2.Centroid();
+				if (gPoint2 != null)
+				{
+					osnaps.AddItem(new OsnapPoint(gPoint2, mode, object2viewcs, ECSMatrix, OsnapPoint.PointCoordSystem.World, this, osnaps.RenderingObject as IvdRenderViewProperties));
+				}
+				return osnaps.Count != count;
+			}
+			if (SPlineFlag != 0)
+			{
+				if (mode == OsnapMode.END)
+				{
+					foreach (gPoint item2 in (IEnumerable)VertexList)
+					{
+						osnaps.AddItem(new OsnapPoint(item2, mode, object2viewcs, ECSMatrix, OsnapPoint.PointCoordSystem.World, this, osnaps.RenderingObject as IvdRenderViewProperties));
+					}
+				}
+				else if (mode == OsnapMode.NEA)
+				{
+					if (mSamplePoints == null)
+					{
+						return osnaps.Count != count;
+					}
+					vdPolyline vdPolyline2 = new vdPolyline(null, new Vertexes(mSamplePoints));
+					return vdPolyline2.getOsnapPoints(object2viewcs, mode, pickPoi, LastPoi, SegCount, osnaps);
+				}
+				return osnaps.Count != count;
+			}
+			if (SegCount == -1)
+			{
+				int numSegments = GetNumSegments();
+				if (numSegments < OsnapPoints.DefaultMaximumOsnaps)
+				{
+					for (int i = 0; i < numSegments; i++)
+					{
+						vdCurve segmentAtIndex = GetSegmentAtIndex(i);
+						if (segmentAtIndex != null)
+						{
+							segmentAtIndex.Thickness = Thickness;
+							segmentAtIndex.getOsnapPoints(segmentAtIndex.ECSMatrix * object2viewcs, mode, pickPoi, LastPoi, -1, osnaps);
+						}
+					}
+				}
+			}
+			else
+			{
+				vdCurve segmentAtIndex2 = GetSegmentAtIndex(SegCount);
+				if (segmentAtIndex2 != null)
+				{
+					segmentAtIndex2.Thickness = Thickness;
+					segmentAtIndex2.getOsnapPoints(segmentAtIndex2.ECSMatrix * object2viewcs, mode, pickPoi, LastPoi, -1, osnaps);
+				}
+			}
+			return osnaps.Count != count;
+		}
+
+		private int GetNumSegments()
+		{
+			if (SPlineFlag != 0)
+			{
+				return 0;
+			}
+			if (VertexList.Count < 2)
+			{
+				return 0;
+			}
+			int num = VertexList.Count - 1;
+			if (Flag == VdConstPlineFlag.PlFlagCLOSE)
+			{
+				num++;
+			}
+			return num;
+		}
+
+		public vdCurve GetSegmentAtPoint(gPoint pt)
+		{
+			return GetSegmentAtIndex(SegmentIndexFromPoint(pt, Globals.DefaultPointEquality));
+		}
+
+		/// <summary>
+		/// Builds the segment starting at vertex index in ECS coordinates: an arc when the polyline
+		/// is planar and the bulge describes an arc, otherwise a line. Returns null for the last
+		/// vertex of an open polyline.
+		/// </summary>
+		private vdCurve GetSegmentAtIndex(int index)
+		{
+			if (SPlineFlag != 0)
+			{
+				return null;
+			}
+			if (index < 0 || index >= VertexList.Count)
+			{
+				return null;
+			}
+			bool flag = Is2D();
+			gPoint pointOnCurve = new gPoint();
+			double Radius = 0.0;
+			double StartAngle = 0.0;
+			double EndAngle = 0.0;
+			Matrix invertion = ECSMatrix.GetInvertion();
+			Vertex vertex = VertexList[index];
+			Vertex vertex2;
+			if (index == VertexList.Count - 1)
+			{
+				if (Flag != VdConstPlineFlag.PlFlagCLOSE)
+				{
+					return null;
+				}
+				vertex2 = VertexList[0];
+			}
+			else
+			{
+				vertex2 = VertexList[index + 1];
+			}
+			vertex = invertion.Transform(vertex);
+			vertex2 = invertion.Transform(vertex2);
+			bool flag2 = false;
+			if (flag)
+			{
+				flag2 = Globals.Bulge2Arc(vertex, vertex2, out pointOnCurve, out Radius, out StartAngle, out EndAngle);
+			}
+			if (!flag2)
+			{
+				return new vdLine(vertex, vertex2);
+			}
+			return new vdArc(null, pointOnCurve, Radius, StartAngle, EndAngle);
+		}
+
+		public vdCurve GetFigureAtSegmentIndex(int index)
+		{
+			vdCurve segmentAtIndex = GetSegmentAtIndex(index);
+			if (segmentAtIndex == null)
+			{
+				return null;
+			}
+			if (segmentAtIndex is vdLine)
+			{
+				vdLine vdLine2 = segmentAtIndex as vdLine;
+				vdLine2.MatchProperties(this, null);
+				vdLine2.StartPoint = ECSMatrix.Transform(vdLine2.StartPoint);
+				vdLine2.EndPoint = ECSMatrix.Transform(vdLine2.EndPoint);
+				return vdLine2;
+			}
+			vdArc vdArc2 = segmentAtIndex as vdArc;
+			vdArc2.MatchProperties(this, null);
+			vdArc2.Center = ECSMatrix.Transform(vdArc2.Center);
+			return vdArc2;
+		}
+
+		/// <summary>
+		/// Spline polylines cannot be extended, so the extend options are reduced to the other
+		/// operand. Two splines are intersected on their 2D samples.
+		/// </summary>
+		public override bool IntersectWith(vdFigure pEntity, VdConstInters intersectOption, gPoints intPoints)
+		{
+			bool flag = false;
+			if (pEntity == null)
+			{
+				return false;
+			}
+			if (SPlineFlag != 0)
+			{
+				if (intersectOption == VdConstInters.VdIntExtendBoth)
+				{
+					intersectOption = VdConstInters.VdIntExtendArg;
+				}
+				else if (intersectOption == VdConstInters.VdIntExtendThis)
+				{
+					intersectOption = VdConstInters.VdIntOnBothOperands;
+				}
+				if (pEntity is vdPolyline && ((vdPolyline)pEntity).SPlineFlag != 0)
+				{
+					gPoints samplePointsThis = GetSamplePointsThis(128, 0.0);
+					gPoints samplePointsThis2 = ((vdPolyline)pEntity).GetSamplePointsThis(128, 0.0);
+					gPoints gPoints3 = Globals.IntersOnBoth2D(samplePointsThis, samplePointsThis2);
+					if (gPoints3.Count == 0)
+					{
+						return false;
+					}
+					intPoints.AddRange(gPoints3);
+					return true;
+				}
+			}
+			CalculateEntities();
+			if (mEntities == null)
+			{
+				return false;
+			}
+			foreach (object mEntity in mEntities)
+			{
+				flag = (((vdFigure)mEntity).IntersectWith(pEntity, intersectOption, intPoints) || flag);
+			}
+			return flag;
+		}
+
+		public override vdEntities Explode()
+		{
+			return InternalExplode(exlodeHatch: true);
+		}
+
+		private vdEntities InternalExplode(bool exlodeHatch)
+		{
+			return InternalExplode(exlodeHatch, VertexList);
+		}
+
+		/// <summary>
+		/// Explodes into lines and arcs, a single sampled polyline for splines, or a solid
+		/// polyhatch when varying widths are present. Undo recording is switched off while the
+		/// parts are built.
+		/// </summary>
+		private vdEntities InternalExplode(bool exlodeHatch, Vertexes verts)
+		{
+			vdEntities vdEntities2 = new vdEntities();
+			vdEntities2.SetUnRegisterDocument(Document);
+			if (Document != null)
+			{
+				Document.PushMatchXproperties(exlodeHatch ? Document.MatchXproperties : (vdDocument.MatchXpropertiesFlag)1);
+				Document.UndoHistory.PushEnable(enable: false);
+			}
+			if (!exlodeHatch || HatchProperties == null || HatchProperties.DrawBoundary)
+			{
+				if (SPlineFlag != 0)
+				{
+					gPoints gPoints2 = null;
+					gPoints2 = ((mSamplePoints == null) ? GetSamplePoints(128, 0.0, verts) : mSamplePoints);
+					vdPolyline vdPolyline2 = new vdPolyline();
+					vdPolyline2.MatchProperties(this, null);
+					vdPolyline2.SPlineFlag = VdConstSplineFlag.SFlagSTANDARD;
+					vdPolyline2.VertexList.RemoveAll();
+					foreach (gPoint item in gPoints2)
+					{
+						vdPolyline2.VertexList.Add(new Vertex(ECSMatrix.Transform(item)));
+					}
+					vdEntities2.AddItem(vdPolyline2);
+				}
+				else
+				{
+					double num = constantwidth();
+					if (exlodeHatch && HatchProperties == null && HasWidths() && num == 0.0)
+					{
+						Matrix invertion = ECSMatrix.GetInvertion();
+						Vertexes vertexes = new Vertexes(VertexList);
+						invertion.Transform(vertexes);
+						double pixelSize = 0.0;
+						int curveResolution = 500;
+						if (Document != null)
+						{
+							curveResolution = Document.ActiveLayOut.CurveResolution;
+							pixelSize = Document.ActivePureDrawEntities.CurveResPixelSize;
+						}
+						vdArray<int> offsetParams;
+						vdArray<gPoints> polyWidth = OffsetStatic.getPolyWidth(vertexes, Flag == VdConstPlineFlag.PlFlagCLOSE, PenWidth, Widths, curveResolution, pixelSize, out offsetParams);
+						vdPolyhatch vdPolyhatch2 = new vdPolyhatch();
+						vdPolyhatch2.MatchProperties(this, null);
+						vdPolyhatch2.PenWidth = 0.0;
+						vdPolyhatch2.LineWeight = VdConstLineWeight.LW_0;
+						vdPolyhatch2.Thickness = Thickness;
+						vdPolyhatch2.ExtrusionVector = ExtrusionVector;
+						vdPolyhatch2.HatchProperties = new vdHatchProperties(VdConstFill.VdFillModeSolid);
+						vdPolyhatch2.HatchProperties.FillBkColor = new vdColor(vdColor.ColorType.ByBlock);
+						vdPolyhatch2.HatchProperties.DrawBoundary = true;
+						for (int num2 = 0; num2 < polyWidth.Count; num2++)
+						{
+							gPoints gPoints3 = polyWidth[num2];
+							if (gPoints3.Count != 0)
+							{
+								vdPolyline vdPolyline2 = new vdPolyline();
+								vdPolyline2.VertexList = new Vertexes(gPoints3);
+								if (offsetParams[num2] == 0)
+								{
+									// Pieces whose offset parameter is 0 are open strips;
+									// appending them reversed makes a closed outline that can be
+									// filled.
+									for (int i = gPoints3.Count - 1; i >= 0; i--)
+									{
+										vdPolyline2.VertexList.Add(gPoints3[i]);
+									}
+								}
+								vdPolyline2.Flag = VdConstPlineFlag.PlFlagCLOSE;
+								vdPolyhatch2.PolyCurves.AddItem(new vdCurves(new vdCurve[] { vdPolyline2 }));
+							}
+						}
+						vdEntities2.AddItem(vdPolyhatch2);
+					}
+					else
+					{
+						bool flag = Is2D();
+						Matrix invertion2 = ECSMatrix.GetInvertion();
+						gPoint pointOnCurve = new gPoint();
+						double Radius = 0.0;
+						double StartAngle = 0.0;
+						double EndAngle = 0.0;
+						for (int i = 0; i < verts.Count; i++)
+						{
+							Vertex vertex = new Vertex(verts[i]);
+							Vertex vertex2;
+							if (i == verts.Count - 1)
+							{
+								if (Flag != VdConstPlineFlag.PlFlagCLOSE)
+								{
+									continue;
+								}
+								vertex2 = new Vertex(VertexList[0]);
+							}
+							else
+							{
+								vertex2 = new Vertex(verts[i + 1]);
+							}
+							vertex = invertion2.Transform(vertex);
+							vertex2 = invertion2.Transform(vertex2);
+							bool flag2 = false;
+							if (flag)
+							{
+								flag2 = Globals.Bulge2Arc(vertex, vertex2, out pointOnCurve, out Radius, out StartAngle, out EndAngle);
+							}
+							if (!flag2)
+							{
+								vdLine vdLine2 = new vdLine();
+								vdLine2.MatchProperties(this, null);
+								vdLine2.PenWidth = num;
+								vdLine2.StartPoint = ECSMatrix.Transform(vertex.VertexPoint);
+								vdLine2.EndPoint = ECSMatrix.Transform(vertex2.VertexPoint);
+								vdEntities2.AddItem(vdLine2);
+							}
+							else
+							{
+								vdArc vdArc2 = new vdArc();
+								vdArc2.MatchProperties(this, null);
+								vdArc2.Center = ECSMatrix.Transform(pointOnCurve);
+								vdArc2.Radius = Radius;
+								vdArc2.PenWidth = num;
+								vdArc2.StartAngle = StartAngle;
+								vdArc2.EndAngle = EndAngle;
+								vdEntities2.AddItem(vdArc2);
+							}
+						}
+					}
+				}
+			}
+			if (exlodeHatch && HatchProperties != null && HatchProperties.FillMode != 0 && HatchProperties.FillMode != VdConstFill.VdFillModeSolid)
+			{
+				HatchProperties.Explode(ECSMatrix, vdEntities2);
+			}
+			if (Document != null)
+			{
+				Document.PopMatchXproperties();
+				Document.UndoHistory.PopEnable();
+			}
+			return vdEntities2;
+		}
+
+		public void Reverse()
+		{
+			VertexList.Reverse();
+			Widths.Reverse();
+			Update();
+		}
+
+		/// <summary>
+		/// With auto-normal hatching on a non-planar outline, the ECS follows the vertex normal,
+		/// flipped to agree with the extrusion's z direction. The cached matrix is reused until
+		/// reset.
+		/// </summary>
+		public override Matrix ECSMatrix
+		{
+			get
+			{
+				if (HatchProperties != null && HatchProperties.HatchMode == vdRender.HatchingMethod.AutoNormal)
+				{
+					if (mEcsMatrix != null)
+					{
+						return mEcsMatrix;
+					}
+					mEcsMatrix = new Matrix();
+					Vector vector = ExtrusionVector;
+					if (!Is2D())
+					{
+						vector = VertexList.GetNormal();
+						if ((object)vector != (object)null && vector.z * ExtrusionVector.z < 0.0)
+						{
+							vector *= -1.0;
+						}
+					}
+					if ((object)vector != (object)null)
+					{
+						mEcsMatrix.ApplyECS2WCS(vector);
+					}
+				}
+				else
+				{
+					if (ExtrusionVector.Is001())
+					{
+						return Matrix.Identity;
+					}
+					if (mEcsMatrix != null)
+					{
+						return mEcsMatrix;
+					}
+					mEcsMatrix = new Matrix();
+					mEcsMatrix.ApplyECS2WCS(ExtrusionVector);
+				}
+				return mEcsMatrix;
+			}
+		}
+
+		/// <summary>
+		/// Transforms vertices, tangents (keeping their lengths) and widths (scaled by the XY
+		/// scale). The hatch is transformed by the change of ECS, which is why the matrix is taken
+		/// before base.Transformby.
+		/// </summary>
+		public override void Transformby(Matrix mat)
+		{
+			if (mat.IsUnitMatrix())
+			{
+				return;
+			}
+			Matrix matrix = ECSMatrix * mat;
+			base.PenColor.Transformby(mat, ExtrusionVector);
+			Vertexes vertexes = VertexList.Clone() as Vertexes;
+			mat.Transform(vertexes);
+			VertexList = vertexes;
+			if ((object)StartTangent != (object)null)
+			{
+				double length = StartTangent.Length;
+				Vector vector = StartTangent.Clone() as Vector;
+				mat.TransformVector(vector, CheckErrors: true);
+				vector *= length;
+				StartTangent = vector;
+			}
+			if ((object)EndTangent != (object)null)
+			{
+				double length2 = EndTangent.Length;
+				Vector vector2 = EndTangent.Clone() as Vector;
+				mat.TransformVector(vector2, CheckErrors: true);
+				vector2 *= length2;
+				EndTangent = vector2;
+			}
+			if (mWidths != null)
+			{
+				DoubleArray doubleArray = mWidths.Clone() as DoubleArray;
+				for (int i = 0; i < doubleArray.Count; i++)
+				{
+					doubleArray[i] *= mat.Properties.GetScaleXY();
+				}
+				Widths = doubleArray;
+			}
+			base.Transformby(mat);
+			if (HatchProperties != null)
+			{
+				Matrix mat2 = matrix * ECSMatrix.GetInvertion();
+				HatchProperties.Transformby(mat2);
+				HatchProperties.HatchOrigin = mat.Transform(HatchProperties.HatchOrigin);
+			}
+		}
+
+		/// <summary>
+		/// Clearing mEntities here is what invalidates the cached exploded segments; every method
+		/// that reads mEntities through CalculateEntities relies on Update having run after the
+		/// vertex list changed, or it sees segments from the old shape.
+		/// </summary>
+		public override void Update()
+		{
+			base.Update();
+			if (HatchProperties != null)
+			{
+				HatchProperties.InternalUpdate();
+			}
+			mEntities = null;
+		}
+
+		/// <summary>
+		/// Draws the hatch fill, then either width strips (solid or outlined, plus a copy at the
+		/// thickness when extruded) or the sampled outline. A Break status stops drawing at once.
+		/// </summary>
+		public override vdRender.DrawStatus Draw(vdRender render)
+		{
+			lock (this)
+			{
+				double num = render.CurveResPixelSize;
+				if (ListStart(render))
+				{
+					return render.StatusDraw;
+				}
+				vdRender.DrawStatus statusDraw = base.Draw(render);
+				if (statusDraw == vdRender.DrawStatus.OK)
+				{
+					mSamplePoints = GetSamplePointsThis(render.CurveResolution, num);
+					if (mSamplePoints.Count > 1)
+					{
+						bool flag = !ECSMatrix.IsUnitMatrix();
+						if (flag)
+						{
+							render.PushMatrix(ECSMatrix);
+						}
+						bool drawBoundary = true;
+						if (HatchProperties != null)
+						{
+							drawBoundary = HatchProperties.DrawBoundary;
+						}
+						if (render.Display == vdRender.DisplayMode.BOUNDINGBOX)
+						{
+							drawBoundary = true;
+						}
+						bool flag2 = render.Display != vdRender.DisplayMode.BOUNDINGBOX && HatchProperties != null;
+						if (flag2)
+						{
+							statusDraw = HatchProperties.FillRegion(render);
+							flag2 = (statusDraw != vdRender.DrawStatus.Break);
+						}
+						bool flag3 = Thickness != 0.0 && flag2;
+						if (flag3)
+						{
+							Matrix mat = new Matrix();
+							mat.TranslateMatrix(0.0, 0.0, Thickness);
+							render.PushMatrix(mat);
+							statusDraw = HatchProperties.FillRegion(render);
+							render.PopMatrix();
+						}
+						if (statusDraw != vdRender.DrawStatus.Break)
+						{
+							double num2 = constantwidth();
+							if (render.Display != vdRender.DisplayMode.BOUNDINGBOX && HasWidths() && (num2 == 0.0 || render.PenStyle.LineType.IsSolid()))
+							{
+								// Only the OpenGL renderer keeps a constant width from the pen;
+								// other renderers draw widths solely through the strips.
+								if (!(render.ActiveRender is vdrawglRender))
+								{
+									num2 = 0.0;
+								}
+								vdGdiPenStyle vdGdiPenStyle2 = new vdGdiPenStyle(render);
+								vdGdiPenStyle2.SetLwWidth(0.0, null);
+								vdGdiPenStyle2.SetStdWidth(0.0);
+								vdGdiPenStyle2.LineType = null;
+								vdGdiPenStyle vdGdiPenStyle3 = render.LockPenStyle;
+								render.LockPenStyle = null;
+								render.PushPenstyle(vdGdiPenStyle2);
+								Vertexes vertexes = VertexList;
+								if (flag)
+								{
+									vertexes = new Vertexes(VertexList);
+									ECSMatrix.GetInvertion().Transform(vertexes);
+								}
+								vdArray<int> offsetParam;
+								vdArray<gPoints> polyWidth = OffsetStatic.getPolyWidth(vertexes, Flag == VdConstPlineFlag.PlFlagCLOSE, PenWidth, Widths, render.CurveResolution, render.PixelSize, out offsetParam);
+								for (int i = 0; i < polyWidth.Count; i++)
+								{
+									gPoints gPoints2 = polyWidth[i];
+									if (gPoints2.Count == 0)
+									{
+										continue;
+									}
+									if (offsetParam[i] != 0)
+									{
+										if (PLineDrawFlag == PLineDrawFlags.SolidWidths)
+										{
+											if (render.ActiveRender is vdrawglRender)
+											{
+												((vdrawglRender)render.ActiveRender).DrawHatchedPolyPolygon(this, new vdArray<gPoints>(new gPoints[] { gPoints2 }), null, new gPoint(), setSolidFill: true);
+											}
+											else
+											{
+												render.DrawSolidPolygon(this, gPoints2, vdRender.PolygonType.Simple);
+											}
+										}
+										else
+										{
+											render.DrawPLine(this, gPoints2);
+										}
+									}
+									statusDraw = render.StatusDraw;
+									if (statusDraw == vdRender.DrawStatus.Break)
+									{
+										break;
+									}
+								}
+								if (PLineDrawFlag == PLineDrawFlags.SolidWidths && Thickness != 0.0 && statusDraw != vdRender.DrawStatus.Break)
+								{
+									Matrix mat2 = new Matrix();
+									mat2.TranslateMatrix(0.0, 0.0, Thickness);
+									render.PushMatrix(mat2);
+									for (int i = 0; i < polyWidth.Count; i++)
+									{
+										gPoints gPoints3 = polyWidth[i];
+										if (gPoints3.Count != 0 && offsetParam[i] != 0)
+										{
+											if (render.ActiveRender is vdrawglRender)
+											{
+												((vdrawglRender)render.ActiveRender).DrawHatchedPolyPolygon(this, new vdArray<gPoints>(new gPoints[] { gPoints3 }), null, new gPoint(), setSolidFill: true);
+											}
+											else
+											{
+												render.DrawSolidPolygon(this, gPoints3, vdRender.PolygonType.Simple);
+											}
+											statusDraw = render.StatusDraw;
+											if (statusDraw == vdRender.DrawStatus.Break)
+											{
+												break;
+											}
+										}
+									}
+									render.PopMatrix();
+								}
+								if (statusDraw != vdRender.DrawStatus.Break)
+								{
+									for (int i = 0; i < polyWidth.Count; i++)
+									{
+										gPoints gPoints4 = polyWidth[i];
+										if (gPoints4.Count != 0)
+										{
+											render.DrawPLine(this, gPoints4, Thickness, vdRender.PolylineFlag.None);
+											statusDraw = render.StatusDraw;
+											if (statusDraw == vdRender.DrawStatus.Break)
+											{
+												break;
+											}
+										}
+									}
+								}
+								render.PopPenstyle();
+								render.LockPenStyle = vdGdiPenStyle3;
+							}
+							else if (Thickness != 0.0 || drawBoundary)
+							{
+								render.DrawPLine(this, mSamplePoints, Thickness, (vdRender.PolylineFlag)((drawBoundary && HatchProperties != null && HatchProperties.FillMode != 0) ? 8192 : 0));
+								statusDraw = render.StatusDraw;
+							}
+						}
+						if (flag)
+						{
+							render.PopMatrix();
+						}
+					}
+				}
+				AfterDraw(render);
+				if (ListEnd(render))
+				{
+					statusDraw = render.StatusDraw;
+				}
+				return statusDraw;
+			}
+		}
+
+		/// <summary>
+		/// Polylines with widths are meshed through a solid polyhatch built from the width
+		/// outlines; others through their samples, closed when a fill is set.
+		/// </summary>
+		public override vdPolyface ToMesh(int CurveResolution)
+		{
+			if (HasWidths())
+			{
+				Matrix invertion = ECSMatrix.GetInvertion();
+				Vertexes vertexes = new Vertexes(VertexList);
+				invertion.Transform(vertexes);
+				double pixelSize = 0.0;
+				int curveResolution = CurveResolution;
+				if (curveResolution == 0 && Document != null)
+				{
+					curveResolution = (CurveResolution = Document.ActiveLayOut.CurveResolution);
+					pixelSize = Document.ActivePureDrawEntities.CurveResPixelSize;
+				}
+				vdArray<int> offsetParams;
+				vdArray<gPoints> polyWidth = OffsetStatic.getPolyWidth(vertexes, Flag == VdConstPlineFlag.PlFlagCLOSE, PenWidth, Widths, curveResolution, pixelSize, out offsetParams);
+				vdPolyhatch vdPolyhatch2 = new vdPolyhatch();
+				vdPolyhatch2.MatchProperties(this, null);
+				vdPolyhatch2.PenWidth = 0.0;
+				vdPolyhatch2.LineWeight = VdConstLineWeight.LW_0;
+				vdPolyhatch2.Thickness = Thickness;
+				vdPolyhatch2.ExtrusionVector = ExtrusionVector;
+				vdPolyhatch2.HatchProperties = new vdHatchProperties(VdConstFill.VdFillModeSolid);
+				vdPolyhatch2.HatchProperties.FillBkColor = new vdColor(vdColor.ColorType.ByBlock);
+				vdPolyhatch2.HatchProperties.DrawBoundary = false;
+				for (int i = 0; i < polyWidth.Count; i++)
+				{
+					gPoints gPoints2 = polyWidth[i];
+					if (gPoints2.Count != 0)
+					{
+						vdPolyline vdPolyline2 = new vdPolyline();
+						vdPolyline2.VertexList = new Vertexes(gPoints2);
+						if (offsetParams[i] == 0)
+						{
+							for (int j = gPoints2.Count - 1; j >= 0; j--)
+							{
+								vdPolyline2.VertexList.Add(gPoints2[j]);
+							}
+						}
+						vdPolyline2.Flag = VdConstPlineFlag.PlFlagCLOSE;
+						vdPolyhatch2.PolyCurves.AddItem(new vdCurves(new vdCurve[] { vdPolyline2 }));
+					}
+				}
+				return vdPolyhatch2.ToMesh(curveResolution);
+			}
+			gPoints samplePoints = GetSamplePoints(CurveResolution, 0.0);
+			bool flag;
+			if (HatchProperties != null && HatchProperties.FillMode != 0)
+			{
+				flag = true;
+				if (!samplePoints.IsClosed())
+				{
+					samplePoints.makeClosed();
+				}
+			}
+			else
+			{
+				flag = false;
+			}
+			vdArray<gPoints> vdArray2 = new vdArray<gPoints>();
+			vdArray2.AddItem(samplePoints);
+			return vdFigure.ToMesh(this, vdArray2, Thickness, flag, false);
+		}
+
+		private void AddSegment(gPoints prevpois, gPoints points, Matrix mInv, vdArray<SimplePolygonSegment> ret)
+		{
+			SimplePolygonSegment simplePolygonSegment = null;
+			prevpois.RemoveEqualPoints();
+			points.RemoveEqualPoints();
+			if (prevpois.Count == 1 && points.Count == 2)
+			{
+				simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Triangle, gPoints.Create(prevpois[0], points[1], points[0]), CounterClockwise: false, mInv);
+				if (simplePolygonSegment.IsValid)
+				{
+					ret.AddItem(simplePolygonSegment);
+				}
+			}
+			else if (prevpois.Count == 2 && points.Count == 1)
+			{
+				simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Triangle, gPoints.Create(prevpois[0], prevpois[1], points[0]), CounterClockwise: false, mInv);
+				if (simplePolygonSegment.IsValid)
+				{
+					ret.AddItem(simplePolygonSegment);
+				}
+			}
+			else if (prevpois.Count == 2 && points.Count == 2)
+			{
+				if (Globals.AreEqual(prevpois[0].x, points[0].x, Globals.DefaultPointEquality) && Globals.AreEqual(prevpois[1].x, points[1].x, Globals.DefaultPointEquality))
+				{
+					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Rectangle, gPoints.Create(prevpois[0], prevpois[1], points[0], points[1]), CounterClockwise: false, mInv);
+					if (simplePolygonSegment.IsValid)
+					{
+						ret.AddItem(simplePolygonSegment);
+					}
+				}
+				else if (Globals.AreEqual(prevpois[0].Distance3D(prevpois[1]), points[0].Distance3D(points[1]), Globals.DefaultPointEquality))
+				{
+					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Parallelogram, gPoints.Create(prevpois[0], prevpois[1], points[0], points[1]), CounterClockwise: false, mInv);
+					if (simplePolygonSegment.IsValid)
+					{
+						ret.AddItem(simplePolygonSegment);
+					}
+				}
+				else
+				{
+					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Trapezium, gPoints.Create(prevpois[0], prevpois[1], points[0], points[1]), CounterClockwise: false, mInv);
+					if (simplePolygonSegment.IsValid)
+					{
+						ret.AddItem(simplePolygonSegment);
+					}
+				}
+			}
+		}
+
+		/// <summary>
+		/// Decomposes the outline into simple shapes along horizontal scan lines after rotating by
+		/// angle_direction, then adds a chord segment for each arc.
+		/// </summary>
+		public vdArray<SimplePolygonSegment> GetPolygonsAreas(double angle_direction)
+		{
+			vdPolyline vdPolyline2 = (vdPolyline)Clone(null);
+			if (!vdPolyline2.IsClockwise())
+			{
+				vdPolyline2.Reverse();
+			}
+			Matrix matrix = new Matrix();
+			matrix.Multiply(vdPolyline2.ECSMatrix.GetInvertion());
+			matrix.RotateZMatrix(0.0 - angle_direction);
+			Matrix invertion = matrix.GetInvertion();
+			vdPolyline2.Transformby(matrix);
+			vdArray<SimplePolygonSegment> vdArray = new vdArray<SimplePolygonSegment>();
+			gPoints gPoints2 = new gPoints();
+			foreach (Vertex item in (IEnumerable)vdPolyline2.VertexList)
+			{
+				gPoints2.Add(item);
+			}
+			vdArray<gPoints> vdArray2 = new vdArray<gPoints>();
+			vdArray2.AddItem(gPoints2);
+			vdArray<ClippingOperation> plOp = new vdArray<ClippingOperation>();
+			plOp.AddItem(ClippingOperation.XOr);
+			SimplePolygonSegment simplePolygonSegment = null;
+			object countoursPolygonObject = PolygonClipper.getCountoursPolygonObject(vdArray2, plOp);
+			if (countoursPolygonObject != null)
+			{
+				vdArray<gPoints> countours = PolygonClipper.getCountours(countoursPolygonObject, vdArray2);
+				if (countours != null)
+				{
+					foreach (gPoints item2 in countours)
+					{
+						gPoints gPoints3 = new gPoints();
+						gPoints3.AddRange(item2);
+						gPoints3.shortAscendingY();
+						foreach (object item3 in (IEnumerable)gPoints3)
+						{
+							((gPoint)item3).x = 0.0;
+						}
+						gPoints3.RemoveEqualPoints();
+						gPoints prevpois = null;
+						foreach (gPoint item4 in (IEnumerable)gPoints3)
+						{
+							gPoints gPoints6 = new gPoints();
+							gPoints6.AddRange(item2);
+							gPoints6.RemoveEqualPoints();
+							gPoints allHorizodalLinePoints = gPoints6.GetAllHorizodalLinePoints(item4.y);
+							if (prevpois != null)
+							{
+								if (prevpois.Count < 3 && allHorizodalLinePoints.Count < 3)
+								{
+									AddSegment(prevpois, allHorizodalLinePoints, invertion, vdArray);
+								}
+								else
+								{
+									gPoints points = allHorizodalLinePoints;
+									gPoints gPoints8 = prevpois;
+									if (prevpois.Count > 2)
+									{
+										double y = prevpois[0].y + 0.0001;
+										gPoints allHorizodalLinePoints2 = item2.GetAllHorizodalLinePoints(y);
+										gPoints8 = new gPoints();
+										foreach (gPoint item5 in (IEnumerable)allHorizodalLinePoints2)
+										{
+											prevpois.shortByPointOrigin(item5);
+											gPoints8.Add(prevpois[0]);
+										}
+									}
+									if (allHorizodalLinePoints.Count > 2)
+									{
+										double y2 = allHorizodalLinePoints[0].y - 0.0001;
+										gPoints allHorizodalLinePoints3 = item2.GetAllHorizodalLinePoints(y2);
+										points = new gPoints();
+										foreach (gPoint item6 in (IEnumerable)allHorizodalLinePoints3)
+										{
+											allHorizodalLinePoints.shortByPointOrigin(item6);
+											points.Add(allHorizodalLinePoints[0]);
+										}
+									}
+									AddSegment(gPoints8, points, invertion, vdArray);
+								}
+							}
+							prevpois = allHorizodalLinePoints;
+						}
+					}
+				}
+			}
+			Vertex vertexItem;
+			Vertex vertexItem2;
+			for (int i = 0; i < vdPolyline2.VertexList.Count; i++)
+			{
+				vertexItem = vdPolyline2.VertexList[i];
+				if (i == vdPolyline2.VertexList.Count - 1)
+				{
+					vertexItem2 = vdPolyline2.VertexList[0];
+				}
+				else
+				{
+					vertexItem2 = vdPolyline2.VertexList[i + 1];
+				}
+				if (Globals.Bulge2Arc(vertexItem, vertexItem2, out var pointOnCurve, out var Radius, out var StartAngle, out var EndAngle))
+				{
+					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Chord, gPoints.Create(vertexItem, vertexItem2, gPoint.Polar(pointOnCurve, StartAngle + Globals.FixAngle(EndAngle - StartAngle) / 2.0, Radius)), vertexItem.Bulge > 0.0, invertion);
+					if (simplePolygonSegment.IsValid)
+					{
+						vdArray.AddItem(simplePolygonSegment);
+					}
+				}
+			}
+			return vdArray;
+		}
+
+		/// <summary>
+		/// Chamfers the corner at vertex index. Returns 1 when the corner was cut or a line added
+		/// to result, and 0 otherwise. The distances must fit within both adjacent segments.
+		/// </summary>
+		public int ChamferAtIndex(int index, double argument1, double argument2, vdDocument.ChamferMethodEnum method, bool trim, vdEntities result)
+		{
+			int result2 = 0;
+			if (Globals.AreEqual(argument1, 0.0, Globals.DefaultLinearEquality) || Globals.AreEqual(argument2, 0.0, Globals.DefaultLinearEquality))
+			{
+				return result2;
+			}
+			if (SPlineFlag != 0)
+			{
+				return result2;
+			}
+			if (!ExtrusionVector.Is001())
+			{
+				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
+				Matrix eCSMatrix = new Matrix(ECSMatrix);
+				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, checkClosed: false);
+				vdPolyline2.ExtrusionVector = new Vector();
+				result2 = vdPolyline2.ChamferAtIndex(index, argument1, argument2, method, trim, result);
+				eCSMatrix.Transform(vdPolyline2.VertexList, checkClosed: false);
+				VertexList = vdPolyline2.VertexList;
+				Update();
+				return result2;
+			}
+			if (index < 1)
+			{
+				return result2;
+			}
+			if (index > VertexList.Count)
+			{
+				return result2;
+			}
+			gPoint gPoint2 = null;
+			gPoint gPoint3 = null;
+			gPoint gPoint4 = null;
+			gPoint gPoint5 = null;
+			gPoint gPoint6 = null;
+			gPoints samplePoints = GetSamplePoints(0, 0.0);
+			int num = index;
+			int num2 = index + 1;
+			bool flag = true;
+			if (samplePoints[samplePoints.Count - 1].AreEqual(samplePoints[samplePoints.Count - 2]))
+			{
+				samplePoints.RemoveLast();
+			}
+			if (index > samplePoints.Count - 2)
+			{
+				if (Flag == VdConstPlineFlag.PlFlagCLOSE || VertexList.IsClosed())
+				{
+					if (VertexList.IsClosed())
+					{
+						gPoint2 = VertexList[index - 1].AsgPoint();
+						gPoint3 = samplePoints[0];
+						gPoint4 = samplePoints[1];
+						num = index;
+						num2 = 0;
+						flag = false;
+						Flag = VdConstPlineFlag.PlFlagCLOSE;
+					}
+					else
+					{
+						gPoint2 = VertexList[index - 1].AsgPoint();
+						gPoint3 = samplePoints[0];
+						gPoint4 = samplePoints[1];
+						num = 0;
+						num2 = 1;
+					}
+				}
+				else
+				{
+					return result2;
+				}
+			}
+			else
+			{
+				gPoint2 = VertexList[index - 1].AsgPoint();
+				gPoint3 = VertexList[index].AsgPoint();
+				if (index == VertexList.Count - 1)
+				{
+					if (Flag == VdConstPlineFlag.PlFlagCLOSE || VertexList.IsClosed())
+					{
+						gPoint4 = samplePoints[0];
+					}
+					else
+					{
+						return result2;
+					}
+				}
+				else
+				{
+					gPoint4 = VertexList[index + 1].AsgPoint();
+				}
+			}
+			if (method == vdDocument.ChamferMethodEnum.EqualDistances)
+			{
+				double num3 = gPoint3.Distance3D(gPoint2);
+				double a = Math.Abs(argument1);
+				double num4 = gPoint3.Distance3D(gPoint4);
+				double a2 = Math.Abs(argument2);
+				if (num3 < a || num4 < a2)
+				{
+					return result2;
+				}
+				gPoint5 = gPoint3.Polar(gPoint3.GetAngle(gPoint2), argument1);
+				gPoint6 = gPoint3.Polar(gPoint3.GetAngle(gPoint4), argument2);
+			}
+			else
+			{
+				gPoint5 = gPoint3.Polar(gPoint3.GetAngle(gPoint2), argument1);
+				if (!Globals.PointOnLine(gPoint2, gPoint3, gPoint5))
+				{
+					return result2;
+				}
+				gPoint gPoint8 = gPoint5.Polar(Globals.FixAngle(gPoint3.GetAngle(gPoint2) - argument2), 1.0);
+				gPoints gPoints3 = new gPoints();
+				IntersectWith(new vdLine(null, gPoint5, gPoint8), VdConstInters.VdIntExtendArg, gPoints3);
+				if (gPoints3.Count == 2)
+				{
+					gPoints3.shortByPointOrigin(gPoint5);
+					gPoint6 = gPoints3[1];
+					if (!Globals.PointOnLine(gPoint3, gPoint4, gPoint6))
+					{
+						return result2;
+					}
+				}
+				else
+				{
+					return result2;
+				}
+			}
+			if (trim)
+			{
+				Vertexes vertexes = VertexList.Clone() as Vertexes;
+				vertexes[num] = new Vertex(gPoint5);
+				if (flag)
+				{
+					vertexes.InsertAt(num2, new Vertex(gPoint6));
+				}
+				else
+				{
+					vertexes[num2] = new Vertex(gPoint6);
+				}
+				VertexList = vertexes;
+				Update();
+				result2 = 1;
+			}
+			else
+			{
+				result.SetUnRegisterDocument(Document);
+				vdLine vdLine2 = new vdLine(Document, gPoint5, gPoint6);
+				result.AddItem(vdLine2);
+				result2 = 1;
+			}
+			return result2;
+		}
+
+		public int Chamfer(double argument1, double argument2, vdDocument.ChamferMethodEnum method, bool trim, out vdEntities result)
+		{
+			int num = 0;
+			result = new vdEntities();
+			if (Globals.AreEqual(argument1, 0.0, Globals.DefaultLinearEquality) || Globals.AreEqual(argument2, 0.0, Globals.DefaultLinearEquality))
+			{
+				return num;
+			}
+			if (SPlineFlag != 0)
+			{
+				return num;
+			}
+			if (!ExtrusionVector.Is001())
+			{
+				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
+				Matrix eCSMatrix = new Matrix(ECSMatrix);
+				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, checkClosed: false);
+				vdPolyline2.ExtrusionVector = new Vector();
+				num = vdPolyline2.Chamfer(argument1, argument2, method, trim, out result);
+				eCSMatrix.Transform(vdPolyline2.VertexList, checkClosed: false);
+				VertexList = vdPolyline2.VertexList;
+				Update();
+				return num;
+			}
+			bool flag = false;
+			// After a trimmed chamfer a vertex is inserted, so the index jumps by two to reach the
+			// next original corner.
+			int num2 = 1;
+			while (!flag)
+			{
+				if (ChamferAtIndex(num2, argument1, argument2, method, trim, result) == 0)
+				{
+					num2++;
+				}
+				else
+				{
+					num2++;
+					if (trim)
+					{
+						num2++;
+					}
+					num++;
+				}
+				if (num2 > VertexList.Count + 1)
+				{
+					flag = true;
+				}
+			}
+			return num;
+		}
+
+		public bool CreateBulge(gPoint Spt, gPoint Ept, gPoint Mpt)
+		{
+			Spt = ECSMatrix.GetInvertion().Transform(Spt);
+			Ept = ECSMatrix.GetInvertion().Transform(Ept);
+			Mpt = ECSMatrix.GetInvertion().Transform(Mpt);
+			int num = VertexList.FindVertexPoint(Spt);
+			int num2 = VertexList.FindVertexPoint(Ept);
+			if (num == -1 || num2 == -1)
+			{
+				return false;
+			}
+			if (num > num2)
+			{
+				gPoint gPoint2 = new gPoint(Spt);
+				Spt = new gPoint(Ept);
+				Ept = new gPoint(gPoint2);
+				int num3 = num;
+				num = num2;
+				num2 = num3;
+			}
+			gPoint Center = null;
+			double Radius = 0.0;
+			double StartAngle = 0.0;
+			double EndAngle = 0.0;
+			if (!Globals.ArcFrom3Points(Spt, Ept, Mpt, out Center, out Radius, out StartAngle, out EndAngle))
+			{
+				return false;
+			}
+			double num4 = Globals.Arc2Bulge(Center, Radius, StartAngle, EndAngle);
+			if (!Spt.AreEqual(Center.Polar(StartAngle, Radius), Globals.DefaultPointEquality))
+			{
+				num4 *= -1.0;
+			}
+			Vertexes vertexes = new Vertexes(VertexList);
+			ECSMatrix.GetInvertion().Transform(vertexes);
+			vertexes[num].Bulge = num4;
+			for (int i = num + 1; i < num2; i++)
+			{
+				vertexes.RemoveAt(num + 1);
+			}
+			ECSMatrix.Transform(vertexes);
+			VertexList = vertexes;
+			Update();
+			return true;
+		}
+
+		/// <summary>
+		/// Replaces runs of four vertices that lie on one arc with a bulged segment, working in ECS
+		/// with bulge equality 0.0001 for the duration.
+		/// </summary>
+		public int AutoBulge(double tolerance)
+		{
+			int result = 0;
+			Vertexes vertexes = new Vertexes(VertexList);
+			ECSMatrix.GetInvertion().Transform(vertexes);
+			double defaultBulgeEquality = Globals.DefaultBulgeEquality;
+			Globals.DefaultBulgeEquality = 0.0001;
+			bool flag = false;
+			int index = 0;
+			while (!flag)
+			{
+				if (CreatePolylineArc4P(vertexes, index, tolerance))
+				{
+					index = 0;
+				}
+				else
+				{
+					result++;
+					index++;
+				}
+				if (index > vertexes.Count - 3)
+				{
+					break;
+				}
+			}
+			Globals.DefaultBulgeEquality = defaultBulgeEquality;
+			ECSMatrix.Transform(vertexes);
+			VertexList = vertexes;
+			Update();
+			return result;
+		}
+
+		/// <summary>
+		/// Fits an arc through vertices index, index+1 and index+3 and accepts it when index+2 lies
+		/// on it too; the two middle vertices are removed. A tolerance limits each chord length,
+		/// and zero disables that limit.
+		/// </summary>
+		private bool CreatePolylineArc4P(Vertexes verts, int index, double tolerance)
+		{
+			int num = index;
+			if (num > verts.Count - 4)
+			{
+				return false;
+			}
+			if (tolerance != 0.0)
+			{
+				if (gPoint.Distance2D(verts[num], verts[num + 1]) > tolerance)
+				{
+					return false;
+				}
+				if (gPoint.Distance2D(verts[num + 1], verts[num + 2]) > tolerance)
+				{
+					return false;
+				}
+				if (gPoint.Distance2D(verts[num + 2], verts[num + 3]) > tolerance)
+				{
+					return false;
+				}
+			}
+			gPoint Center = null;
+			double Radius = 0.0;
+			double StartAngle = 0.0;
+			double EndAngle = 0.0;
+			if (!Globals.ArcFrom3Points(verts[num], verts[num + 3], verts[num + 1], out Center, out Radius, out StartAngle, out EndAngle))
+			{
+				return false;
+			}
+			if (Globals.PointOnArc(Center, Radius, StartAngle, EndAngle, verts[num + 2]))
+			{
+				double num2 = Globals.Arc2Bulge(Center, Radius, StartAngle, EndAngle);
+				if (!((gPoint)verts[num]).AreEqual(Center.Polar(StartAngle, Radius), Globals.DefaultPointEquality))
+				{
+					num2 *= -1.0;
+				}
+				verts[num].Bulge = num2;
+				for (int i = num; i < num + 2; i++)
+				{
+					verts.RemoveAt(num + 1);
+				}
+				CreatePolylineArc4P(verts, index, 0.0);
+				return true;
+			}
+			return false;
+		}
+
+		public override void Serialize(Serializer serializer)
+		{
+			base.Serialize(serializer);
+			if (mHatchProperties != null && mHatchProperties.FillMode != 0)
+			{
+				serializer.Serialize(mHatchProperties, "HatchProperties");
+			}
+			if (mFlag != VdConstPlineFlag.PlFlagOPEN)
+			{
+				serializer.Serialize(mFlag, "Flag");
+			}
+			if (mSplineFlag != 0)
+			{
+				serializer.Serialize(mSplineFlag, "SPlineFlag");
+			}
+			if (mWeights != null && mWeights.Count > 0)
+			{
+				serializer.Serialize(mWeights, "Weights");
+			}
+			// Knots are written only when there are more than vertices, matching CalculateKnots.
+			if (mKnots != null && mKnots.Count > mVertexes.Count)
+			{
+				serializer.Serialize(mKnots, "Knots");
+			}
+			if (mWidths != null && mWidths.Count > 0)
+			{
+				serializer.Serialize(mWidths, "Widths");
+			}
+			serializer.Serialize(mPLineDrawFlag, "PLineDrawFlag");
+			serializer.Serialize(mVertexes, "VertexList");
+			serializer.Serialize(mStartTangent, "StartTangent");
+			serializer.Serialize(mEndTangent, "EndTangent");
+		}
+
+		public override bool DeSerialize(DeSerializer deserializer, string fieldname, object value)
+		{
+			if (base.DeSerialize(deserializer, fieldname, value))
+			{
+				return true;
+			}
+			if (fieldname == "HatchProperties")
+			{
+				mHatchProperties = (vdHatchProperties)value;
+			}
+			else if (fieldname == "Flag")
+			{
+				mFlag = (VdConstPlineFlag)value;
+			}
+			else if (fieldname == "SPlineFlag")
+			{
+				mSplineFlag = (VdConstSplineFlag)value;
+			}
+			else if (fieldname == "Weights")
+			{
+				mWeights = (DoubleArray)value;
+			}
+			else if (fieldname == "Knots")
+			{
+				mKnots = (DoubleArray)value;
+			}
+			else if (fieldname == "Widths")
+			{
+				mWidths = (DoubleArray)value;
+			}
+			else if (fieldname == "PLineDrawFlag")
+			{
+				mPLineDrawFlag = (PLineDrawFlags)value;
+			}
+			else if (fieldname == "VertexList")
+			{
+				mVertexes = (Vertexes)value;
+			}
+			else if (fieldname == "StartTangent")
+			{
+				mStartTangent = (Vector)value;
+			}
+			else if (fieldname == "EndTangent")
+			{
+				mEndTangent = (Vector)value;
+			}
+			else
+			{
+				return false;
+			}
+			return true;
+		}
+
+		internal override bool IsCurveDepend => true;
+
+		/// <summary>
+		/// A zero vertex hash yields zero for the whole object.
+		/// </summary>
+		public override int GetCompareHash()
+		{
+			int num = 17;
+			num = num * 23 + GetType().GetHashCode();
+			num = num * 23 + Flag.GetHashCode();
+			int compareHashCode = VertexList.GetCompareHashCode();
+			if (compareHashCode == 0)
+			{
+				return 0;
+			}
+			num = num * 23 + compareHashCode;
+			num = num * 23 + SPlineFlag.GetHashCode();
+			if (HatchProperties != null)
+			{
+				num = num * 23 + HatchProperties.GetCompareHashCode();
+			}
+			return num;
+		}
+	}
+}

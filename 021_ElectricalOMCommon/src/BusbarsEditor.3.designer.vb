@@ -1,0 +1,57 @@
+Partial Class BusbarsEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents NumericUpDownCa50 As NumericUpDown
+    Friend WithEvents NumericUpDownCa45 As NumericUpDown
+    Friend WithEvents NumericUpDownCa40 As NumericUpDown
+    Friend WithEvents Label18 As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents Label20 As Label
+    Friend WithEvents NumericUpDownCa35 As NumericUpDown
+    Friend WithEvents NumericUpDownCa30 As NumericUpDown
+    Friend WithEvents NumericUpDownCa25 As NumericUpDown
+    Friend WithEvents Label17 As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Label16 As Label
+    Friend WithEvents Label37 As Label
+    Friend WithEvents TextBoxTemp As TextBox
+    Friend WithEvents Label36 As Label
+    Friend WithEvents TextBoxCPCCSA As TextBox
+    Friend WithEvents Label35 As Label
+    Friend WithEvents TextBoxLiveCSA As TextBox
+    Friend WithEvents GroupBoxMaterial As GroupBox
+    Friend WithEvents RadioButtonAl As RadioButton
+    Friend WithEvents RadioButtonCu As RadioButton
+    Friend WithEvents NumericUpDownrRSteelCasingCPC20 As NumericUpDown
+    Friend WithEvents Label38 As Label
+    Friend WithEvents TextBoxCasingCSA As TextBox
+    Friend WithEvents Label40 As Label
+    Friend WithEvents ToolStripButtonSave As ToolStripButton
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents InsertToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ManufactureToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents BasbarFamelyToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents BasbarToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents CopyToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents DeleteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TextBoxGUID As TextBox
+    Friend WithEvents Label39 As Label
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Label41 As Label
+    Friend WithEvents NumericUpDownXVoltageDrop As NumericUpDown
+    Friend WithEvents TextBoxKBasbarCase As TextBox
+    Friend WithEvents TextBoxKBasbar2 As TextBox
+    Friend WithEvents Label42 As Label
+    Friend WithEvents Label43 As Label
+    Friend WithEvents NumericUpDownIscAt1sec As NumericUpDown
+    Friend WithEvents GroupBoxCaseMaterial As GroupBox
+    Friend WithEvents RadioButtonCaseSteel As RadioButton
+    Friend WithEvents RadioButtonCaseAl As RadioButton
+    Friend WithEvents RadioButtonCaseCu As RadioButton
+End Class

@@ -1,0 +1,38 @@
+Public Class FileExistsHelper
+
+    Private Shared m_Thread As Threading.Thread
+    Private Shared m_File As String = String.Empty
+    Private Shared m_Exists As Boolean = False
+
+    ''' <summary>
+    ''' Checks for file existence, but stops checking after timeOut milliseconds.
+    ''' </summary>
+    Public Shared Function FileExists(ByVal file As String, Optional timeOut As Integer = 2000) As Boolean
+
+        ' State is shared across calls, so the result comes back through m_Exists.
+        m_File = file
+        m_Exists = False
+
+        ' The token cancels itself after timeOut milliseconds (2000 by default). Wait then throws
+        ' OperationCanceledException and False is returned.
+        Using ts As New Threading.CancellationTokenSource(timeOut)
+            Try
+                Dim t = Threading.Tasks.Task.Run(AddressOf CallFileExists, ts.Token)
+                t.Wait(ts.Token)
+            Catch ex As OperationCanceledException
+                m_Exists = False
+            Catch ex As AggregateException
+                ' Errors from the check are only printed, and the result stays False.
+                For Each exception In ex.InnerExceptions
+                    Debug.Print(exception.Message)
+                Next
+            End Try
+        End Using
+        Return m_Exists
+    End Function
+
+    Private Shared Sub CallFileExists()
+        m_Exists = My.Computer.FileSystem.FileExists(m_File)
+    End Sub
+
+End Class

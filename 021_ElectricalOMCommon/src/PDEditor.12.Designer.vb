@@ -1,0 +1,52 @@
+Partial Class PDEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripButtonRemoveAttachment As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DataGridViewAttachements As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridViewTextBoxColumn47 As System.Windows.Forms.DataGridViewLinkColumn
+    Friend WithEvents DataGridViewTextBoxColumn48 As System.Windows.Forms.DataGridViewLinkColumn
+    Friend WithEvents AttachmentDescription As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column7 As System.Windows.Forms.DataGridViewLinkColumn
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonCETA As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonLTE As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonCLE As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TabPageLetThroughEnergy As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageCurrentLimiting As System.Windows.Forms.TabPage
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonCopyAttachment As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TabPageDiscriminationTables As System.Windows.Forms.TabPage
+    Friend WithEvents TextBoxDiscriminationReferenceCatalog As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxAvailableDevicesForDiscrimination As System.Windows.Forms.ComboBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents ButtonAddDeviceForDiscrimination As System.Windows.Forms.Button
+    Friend WithEvents DiscriminatioTable As DiscriminationTable
+    Friend WithEvents ButtonDeleteDescrimination As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonPublish As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ButtonGenerateId As System.Windows.Forms.Button
+    Friend WithEvents TextBoxRCDType As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents PanelMCBCurve As System.Windows.Forms.Panel
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxMCBCurveType As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolStripButtonSaveGenerics As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DataGridViewTextBoxColumn24 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumnLTType As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents Column9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column11 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents Column10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyCurvePointsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteCurvePointsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckBoxHidden As System.Windows.Forms.CheckBox
+    Friend WithEvents ClipCopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClipPasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButtonOpenForCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+End Class

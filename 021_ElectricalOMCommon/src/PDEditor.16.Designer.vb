@@ -1,0 +1,52 @@
+Partial Class PDEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripTextBoxMinTg As ToolStripTextBox
+    Friend WithEvents ToolStripMenuItem14 As ToolStripMenuItem
+    Friend WithEvents ToolStripTextBoxMaxTg As ToolStripTextBox
+    Friend WithEvents MakeIsdIiToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripLabel1 As ToolStripLabel
+    Friend WithEvents ToolStripTextBoxIrAutoMinValue As ToolStripTextBox
+    Friend WithEvents ToolStripLabel2 As ToolStripLabel
+    Friend WithEvents ToolStripTextBoxIrAutoMaxValue As ToolStripTextBox
+    Friend WithEvents ToolStripLabel3 As ToolStripLabel
+    Friend WithEvents ToolStripTextBoxIrAutoStep As ToolStripTextBox
+    Friend WithEvents ToolStripButtonAutoIr As ToolStripButton
+    Friend WithEvents ToolStripLabel4 As ToolStripLabel
+    Friend WithEvents ToolStripTextBoxIiAutoMinValue As ToolStripTextBox
+    Friend WithEvents ToolStripLabel5 As ToolStripLabel
+    Friend WithEvents ToolStripTextBoxIiAutoMaxValue As ToolStripTextBox
+    Friend WithEvents ToolStripLabel6 As ToolStripLabel
+    Friend WithEvents ToolStripTextBoxIiAutoStep As ToolStripTextBox
+    Friend WithEvents ToolStripButtonAutoIi As ToolStripButton
+    Friend WithEvents ToolStripSeparator48 As ToolStripSeparator
+    Friend WithEvents ToolStripTextBoxIiDefault As ToolStripTextBox
+    Friend WithEvents ToolStripButtonSetIiDefault As ToolStripButton
+    Friend WithEvents ToolStripSeparator49 As ToolStripSeparator
+    Friend WithEvents ToolStripTextBoxTrDefault As ToolStripTextBox
+    Friend WithEvents ToolStripButtonSetTrDefault As ToolStripButton
+    Friend WithEvents ToolStripSeparator50 As ToolStripSeparator
+    Friend WithEvents ToolStripTextBoxIsdDefault As ToolStripTextBox
+    Friend WithEvents ToolStripButtonSetIsdDefault As ToolStripButton
+    Friend WithEvents ARMSToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripButtonGenMultipleAll As ToolStripButton
+    Friend WithEvents IiToolStripMenuItem10per As ToolStripMenuItem
+    Friend WithEvents InsertDeviceRatingToAllFamiliesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripTextBoxRatingToAll As ToolStripTextBox
+    Friend WithEvents ToolStripSeparator51 As ToolStripSeparator
+    Friend WithEvents ToolStripLabel7 As ToolStripLabel
+    Friend WithEvents ToolStripTextBoxTrAutoMinValue As ToolStripTextBox
+    Friend WithEvents ToolStripLabel8 As ToolStripLabel
+    Friend WithEvents ToolStripTextBoxTrAutoMaxValue As ToolStripTextBox
+    Friend WithEvents ToolStripLabel9 As ToolStripLabel
+    Friend WithEvents ToolStripTextBoxTrAutoStep As ToolStripTextBox
+    Friend WithEvents ToolStripButtonAutoTr As ToolStripButton
+    Friend WithEvents StepSettingEditorTr As StepSettingEditor
+    Friend WithEvents StepSettingEditorIr As StepSettingEditor
+    Friend WithEvents StepSettingEditorIsd As StepSettingEditor
+    Friend WithEvents StepSettingEditorTsd As StepSettingEditor
+    Friend WithEvents StepSettingEditorIi As StepSettingEditor
+    Friend WithEvents StepSettingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PasteStepSettingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripTextBoxStepSettingKey As ToolStripTextBox
+End Class

@@ -1,0 +1,60 @@
+Partial Class PDEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PictureBox6 As PictureBox
+    Friend WithEvents PictureBox5 As PictureBox
+    Friend WithEvents DataGridViewTextBoxColumn8 As Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn21 As Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn22 As Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn23 As Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents GroupBox7 As GroupBox
+    Friend WithEvents GroupBox6 As GroupBox
+    Friend WithEvents DataGridViewLT As DataGridView
+    Friend WithEvents TabControl5 As TabControl
+    Friend WithEvents TabPage12 As TabPage
+    Friend WithEvents DataGridViewGC As DataGridView
+    Friend WithEvents DataGridViewTextBoxColumn25 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn26 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn27 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn28 As DataGridViewTextBoxColumn
+    Friend WithEvents PictureBox7 As PictureBox
+    Friend WithEvents TabPage13 As TabPage
+    Friend WithEvents PictureBox8 As PictureBox
+    Friend WithEvents PanelI2tGround As Panel
+    Friend WithEvents Label5 As Label
+    Friend WithEvents NumericUpDownI2tGround As NumericUpDown
+    Friend WithEvents Label6 As Label
+    Friend WithEvents CheckBoxI2tGround As CheckBox
+    Friend WithEvents NumericUpDown5 As NumericUpDown
+    Friend WithEvents Label8 As Label
+    Friend WithEvents NumericUpDown4 As NumericUpDown
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents PictureBoxSymbol As PictureBox
+    Friend WithEvents ContextMenuStripTree As ContextMenuStrip
+    Friend WithEvents CopyToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents MoveUpToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MoveDownToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents DeleteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ComboBoxType As ComboBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents NumericUpDownRCDmA As NumericUpDown
+    Friend WithEvents Label11 As Label
+    Friend WithEvents PanelRCD As Panel
+    Friend WithEvents CheckBoxRCDAdjustable As CheckBox
+    Friend WithEvents PanelMCCBSettings As Panel
+    Friend WithEvents DataGridViewTextBoxColumn17 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn16 As DataGridViewTextBoxColumn
+    Friend WithEvents Column1 As DataGridViewTextBoxColumn
+    Friend WithEvents Column2 As DataGridViewTextBoxColumn
+    Friend WithEvents ContextMenuStripTimeAmps As ContextMenuStrip
+    Friend WithEvents CopyToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents DeleteToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents Column3 As DataGridViewComboBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As DataGridViewTextBoxColumn
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class PDEditor
+    Inherits System.Windows.Forms.Form
+
+End Class

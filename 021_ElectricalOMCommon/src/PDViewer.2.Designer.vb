@@ -1,0 +1,49 @@
+Partial Class PDViewer
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents ToolStripContainer1 As ToolStripContainer
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents CoordinationLabel As ToolStripStatusLabel
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents ToolStripButtonSettingGripsVisible As ToolStripButton
+    Friend WithEvents ToolStripButtonPrint As ToolStripButton
+    Friend WithEvents ToolStripButtonAdd As ToolStripButton
+    Public WithEvents PdSettings1 As PDSettings
+    Public WithEvents CurveViewer1 As CurveViewer
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStripButtonShowMinIsc As ToolStripButton
+    Friend WithEvents ToolStripButtonShowMaxIsc As ToolStripButton
+    Friend WithEvents ToolStripButtonShowIef As ToolStripButton
+    Friend WithEvents ToolStripButtonShowCableI2t As ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Public WithEvents ToolStripComboBoxStudyType As ToolStripComboBox
+    Friend WithEvents ToolStripButtonExtract As ToolStripButton
+    Friend WithEvents ToolStripButtonCancel As ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Public WithEvents ToolStripButtonSave As ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents ToolStripButtonDiscrimnationTable As ToolStripButton
+    Friend WithEvents ToolStripButtonShowCPCI2t As ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
+    Friend WithEvents ToolStripButtonShowArcFault As ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents ToolStripDropDownButtonArc As ToolStripDropDownButton
+    Friend WithEvents CircuitProtectionDeviceLocationFeederDistributionCircuitToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LoadEndLocationEquipmentToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents InfoAboutLocationsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Public WithEvents ToolStripButtonBreakingTimes As ToolStripButton
+    Public WithEvents ToolStripComboBoxCurves As ToolStripComboBox
+    Friend WithEvents ToolStripButtonShowIb As ToolStripButton
+    Friend WithEvents ClearToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripButtonGrandingMargin As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator15 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator12 As ToolStripSeparator
+    Friend WithEvents OptionsToolStripMenuItem As ToolStripMenuItem
+End Class

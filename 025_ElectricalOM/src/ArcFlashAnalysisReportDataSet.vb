@@ -1,0 +1,2 @@
+Partial Class ArcFlashAnalysisReportDataSet
+End Class

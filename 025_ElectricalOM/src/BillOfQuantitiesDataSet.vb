@@ -1,0 +1,6 @@
+Partial Class BillOfQuantitiesDataSet
+    Partial Class ItemDataTable
+
+    End Class
+
+End Class

@@ -1,0 +1,493 @@
+Imports General
+Imports ElectricalOMCommon
+Imports ElectricalOMCommon.Tree
+Imports SchematicsVDF.MiviTro.Generics
+Imports System.ComponentModel
+Imports PelmeRa.Primitives
+Imports ElectricalOMTools.Functions
+Imports DevExpress.Spreadsheet
+Imports SchematicsVDF.General
+
+Partial Public Class CircuitDetailsDataGrids
+    Inherits System.Windows.Forms.UserControl
+
+
+    Public Sub SetSelections(elements As List(Of TreeNode), dg As DataGridView, Optional assign As Boolean = False)
+        ' Any call made while the tab pages are being cycled returns here without changing a
+        ' selection.
+        If underFirstVisit = True Then
+            Return
+        End If
+
+        ' On the first call every tab page is selected once and the original tab restored. A
+        ' DataGridView on a never-shown tab page may not have created its handle yet, so rows
+        ' selected on it could be lost. Paint is suspended on the parent so the cycling is not
+        ' seen.
+        If firstVisit = False Then
+            firstVisit = True
+            underFirstVisit = True
+            Dim st As TabPage = TabControlDetails.SelectedTab
+            ControlSuspendLayout.SuspendPaint(TabControlDetails.Parent)
+
+            For Each t As TabPage In TabControlDetails.TabPages
+
+                TabControlDetails.SelectedTab = t
+
+            Next
+
+            TabControlDetails.SelectedTab = st
+            ControlSuspendLayout.ResumePaint(TabControlDetails.Parent, True)
+            underFirstVisit = False
+        End If
+        under_set_selection = True
+
+        dg.ClearSelection()
+
+        For Each el As TreeNode In elements
+
+            ' ElemetsRows maps each grid to the row index of every node. Nodes missing for this
+            ' grid are skipped, so an empty or unmatched list leaves the grid with no selection.
+            If ElemetsRows.ContainsKey(dg) AndAlso ElemetsRows(dg).ContainsKey(el) Then
+                dg.Rows.Item(ElemetsRows(dg)(el)).Selected = True
+
+            End If
+
+        Next
+
+        ' The remembered grid changes only when at least one row ended up selected.
+        If dg.SelectedRows.Count > 0 Then
+            ActiveDataGridForPreservingSelections = dg
+        End If
+
+        ' Grids 20 pixels tall or less are not scrolled.
+        If dg.SelectedRows.Count > 0 AndAlso dg.Height > 20 Then
+            ' Scrolling is best effort; any exception is swallowed and the selection stays.
+            Try
+
+                ' SelectedRows need not be ordered by row index, so the smaller index of its first
+                ' and last entries is used. Example: entries at rows 12 and 4 scroll to row 4.
+                If dg.SelectedRows.Count > 1 Then
+                    dg.FirstDisplayedScrollingRowIndex = Math.Min(dg.SelectedRows(0).Index, dg.SelectedRows(dg.SelectedRows.Count - 1).Index)
+                Else
+                    dg.FirstDisplayedScrollingRowIndex = dg.SelectedRows(0).Index
+                End If
+
+            Catch ex As Exception
+
+            End Try
+
+        End If
+        under_set_selection = False
+
+    End Sub
+
+    ''' <summary>
+    ''' Applies the cable chosen in CircuitDetailsSelectCable to every selected cable or db row.
+    ''' Each element is loaded into the matching circuit editor, its controls are set as a user
+    ''' would set them, and its apply button is pressed.
+    ''' </summary>
+    Private Sub SetConductorButtonChecked(sender As Object, e As DataGridViewButtonHeaderCellEventArgs)
+
+        Dim dgv As DataGridView = Me.DataGridViewConductor
+        ' With nothing selected, no dialog is shown.
+        If dgv.SelectedRows.Count = 0 Then Return
+        Dim header As DatagridViewButtonHeaderCell = sender
+
+        Dim elements As New List(Of TreeNode)
+
+        Dim f As New CircuitDetailsSelectCable
+        f.CableDetailsSelectionControl1.init(_phase, _IsDC)
+        If f.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+
+            ' Any wait form still open is closed first so ShowWaitForm is not called over it.
+            If _MainForm.SplashScreenManager1.IsSplashFormVisible Then
+                _MainForm.SplashScreenManager1.CloseWaitForm()
+            End If
+            _MainForm.SplashScreenManager1.ShowWaitForm()
+
+            Me._main.Cursor = Cursors.WaitCursor
+
+            Dim guid As Guid = Guid.NewGuid
+            Dim layoutExpandCancelToken As Guid = Guid.NewGuid
+
+            ' The tokens from DisableRedraw and DisableLayout replace the generated Guids and must
+            ' be passed back to EnableRedraw and EnableLayout. Layout is enabled before EndUndo;
+            ' redraw only after the calculations and the tree refresh.
+            guid = Me._main.__schematics_control._ptr_root.DisableRedraw
+            layoutExpandCancelToken = Me._main.__schematics_control._ptr_root.DisableLayout
+
+            ' All editor applications between BeginUndo and EndUndo form one undo step, and ind
+            ' must reach EndUndo.
+            Dim ind As Integer = _main.BeginUndo("Circuit details conductor edit", True, False)
+
+            Dim layoutList As New List(Of LayoutOM)
+
+            For Each row As DataGridViewRow In dgv.SelectedRows
+
+                If row.Index >= 0 Then
+                    Dim element As element = getElementFromRow(row.Index, dgv)
+                    ' Rows with no element are skipped and are not reselected afterwards.
+                    If Not element Is Nothing Then
+                        elements.Add(element)
+                        PDimportFunctions.SetWaitFormText("Applying:" & element.Description)
+                        If Not element.Parent Is Nothing AndAlso Not layoutList.Contains(element.Parent.ExtendedTag) Then
+                            layoutList.Add(element.Parent.ExtendedTag)
+                        End If
+
+                        ' Only cable and db nodes are edited; elements of other types are still
+                        ' reselected afterwards.
+                        If element.TreeNodeType = TreeNode.EnumTreeNodeType.cable Then
+
+
+                            Me._main.FinalCircuitEditorForGrid.FromCableChange = True
+                            Me._main.FinalCircuitEditorForGrid.this = element
+                            Me._main.FinalCircuitEditorForGrid.Dialog1_Load()
+
+                            ' The standard, material, insulation and armour are copied with
+                            ' SkipFilterCables True, then FilterCables2 is called once with it
+                            ' False, so the editor's cable list is built from all copied settings
+                            ' together.
+                            Me._main.FinalCircuitEditorForGrid.SkipFilterCables = True
+                            Me._main.FinalCircuitEditorForGrid.ComboBoxStandard.SelectedItem = f.CableDetailsSelectionControl1.ComboBoxStandard.SelectedItem
+                            Me._main.FinalCircuitEditorForGrid.RadioButtonCu.Checked = f.CableDetailsSelectionControl1.RadioButtonCu.Checked
+                            Me._main.FinalCircuitEditorForGrid.RadioButtonAl.Checked = f.CableDetailsSelectionControl1.RadioButtonAl.Checked
+                            Me._main.FinalCircuitEditorForGrid.ComboBoxInsulation.SelectedIndex = f.CableDetailsSelectionControl1.ComboBoxInsulation.SelectedIndex
+                            Me._main.FinalCircuitEditorForGrid.ComboBoxArmourKind.SelectedIndex = f.CableDetailsSelectionControl1.ComboBoxArmourKind.SelectedIndex
+                            Me._main.FinalCircuitEditorForGrid.SkipFilterCables = False
+                            Me._main.FinalCircuitEditorForGrid.FilterCables2(Me._main.FinalCircuitEditorForGrid.ComboBoxArmourKind, Nothing)
+
+                            ' cableIndexes maps combo positions to cable table indexes, and the
+                            ' chosen cable's table index is looked up in the editor's own filtered
+                            ' list. Example: dialog position 2 holds table index 57 and the editor
+                            ' list is 12, 57, 60, so indA is 1. If the editor list lacks it, indA
+                            ' is -1 and the circuit is left unchanged without being reported.
+                            Dim indC As Integer = f.CableDetailsSelectionControl1.cableIndexes(f.CableDetailsSelectionControl1.ComboBox3.SelectedIndex)
+                            Dim indA As Integer = Me._main.FinalCircuitEditorForGrid.cableIndexes.IndexOf(indC)
+
+                            If indA >= 0 AndAlso Me._main.FinalCircuitEditorForGrid.ComboBox3.Items.Count > indA Then
+
+                                Dim cab1 As Hashtable = f.CableDetailsSelectionControl1.getSelectedCable
+                                Dim cab2 As Hashtable = cables(Me._main.FinalCircuitEditorForGrid.cableIndexes(indA))
+                                ' Is compares references, so the cable is applied only when both
+                                ' lookups give the same Hashtable object from cables.
+                                If cab1 Is cab2 Then
+                                    Me._main.FinalCircuitEditorForGrid.ComboBox3.SelectedIndex = indA
+                                    Me._main.FinalCircuitEditorForGrid.Button1_Click(Nothing, Nothing)
+                                End If
+
+                            End If
+
+                        ElseIf element.TreeNodeType = TreeNode.EnumTreeNodeType.db Then
+
+                            Me._main.DBCircuitEditor1.FromCableChange = True
+                            Me._main.DBCircuitEditor1.this = element
+                            Me._main.DBCircuitEditor1.Dialog1_Load()
+
+                            Me._main.DBCircuitEditor1.SkipFilterCables = True
+                            Me._main.DBCircuitEditor1.ComboBoxStandard.SelectedItem = f.CableDetailsSelectionControl1.ComboBoxStandard.SelectedItem
+                            Me._main.DBCircuitEditor1.RadioButtonCu.Checked = f.CableDetailsSelectionControl1.RadioButtonCu.Checked
+                            Me._main.DBCircuitEditor1.RadioButtonAl.Checked = f.CableDetailsSelectionControl1.RadioButtonAl.Checked
+                            Me._main.DBCircuitEditor1.ComboBoxInsulation.SelectedIndex = f.CableDetailsSelectionControl1.ComboBoxInsulation.SelectedIndex
+                            Me._main.DBCircuitEditor1.ComboBoxArmourKind.SelectedIndex = f.CableDetailsSelectionControl1.ComboBoxArmourKind.SelectedIndex
+                            Me._main.DBCircuitEditor1.SkipFilterCables = False
+
+                            Me._main._DBCircuitEditor1.FilterCables2(Me._main.DBCircuitEditor1.ComboBoxArmourKind, Nothing)
+
+                            Dim indC As Integer = f.CableDetailsSelectionControl1.cableIndexes(f.CableDetailsSelectionControl1.ComboBox3.SelectedIndex)
+                            Dim indA As Integer = Me._main.DBCircuitEditor1.cableIndexes.IndexOf(indC)
+
+                            If indA >= 0 AndAlso Me._main.DBCircuitEditor1.ComboBox3.Items.Count > indA Then
+
+                                Dim cab1 As Hashtable = f.CableDetailsSelectionControl1.getSelectedCable
+                                Dim cab2 As Hashtable = cables(Me._main.DBCircuitEditor1.cableIndexes(indA))
+                                If cab1 Is cab2 Then
+                                    Me._main.DBCircuitEditor1.ComboBox3.SelectedIndex = indA
+                                    Me._main.DBCircuitEditor1.Button1_Click(Nothing, Nothing)
+                                End If
+
+                            End If
+
+                            Me._main.DBCircuitEditor1.FromCableChange = False
+
+                        End If
+                    End If
+
+                End If
+
+            Next
+
+            Me._main.__schematics_control._ptr_root.EnableLayout(layoutExpandCancelToken)
+            Me._main.EndUndo(ind)
+
+            Me._main.BypasCircuitDetails = True
+            Me._main.updatecalcs(False)
+            Me._main.is_save()
+
+            Me._main.TreeView1_AfterSelect(Me, New TreeViewEventArgs(Me._main.TreeView1.SelectedNode))
+
+            Me._main.BypasCircuitDetails = False
+            Me._main.__schematics_control._ptr_root.EnableRedraw(guid, True)
+
+            If _MainForm.SplashScreenManager1.IsSplashFormVisible Then
+                _MainForm.SplashScreenManager1.CloseWaitForm()
+            End If
+            ' Rows are reselected through the elements, not through stored row indexes.
+            SetSelections(elements, dgv, False)
+            Me._main._schematics_control._ptr_root._force_call_garbage_collector()
+
+            Me._main.Cursor = Cursors.Default
+
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Applies an installation method chosen per cable code to the selected cable and db rows.
+    ''' Circuits whose code has no entry in form.Selection are left unchanged and listed in a
+    ''' warning.
+    ''' </summary>
+    Private Sub SetConductorInstallationMethodButtonChecked(sender As Object, e As DataGridViewButtonHeaderCellEventArgs)
+
+        Dim dgv As DataGridView = Me.DataGridViewConductor
+        Dim header As DatagridViewButtonHeaderCell = sender
+
+        Dim elements As New List(Of TreeNode)
+        Dim form As New CircuitDetailsInstallationMethodSelector
+        form.Phase = _phase
+
+
+        ' Each distinct CableActualCode is passed once to the selector. With no elements selected,
+        ' codes is empty and no dialog is shown.
+        Dim codes As New List(Of String)
+
+        For Each row As DataGridViewRow In dgv.SelectedRows
+
+            If row.Index >= 0 Then
+                Dim element As element = getElementFromRow(row.Index, dgv)
+                If Not element Is Nothing Then
+                    elements.Add(element)
+                End If
+
+                If Not element Is Nothing AndAlso Not codes.Contains(element.CableActualCode) Then
+                    codes.Add(element.CableActualCode)
+                End If
+            End If
+
+        Next
+
+        If codes.Count > 0 Then
+
+            form.InstallationMethodSelector1.Init(codes, _phase)
+
+            If form.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+
+                If _MainForm.SplashScreenManager1.IsSplashFormVisible Then
+                    _MainForm.SplashScreenManager1.CloseWaitForm()
+                End If
+                _MainForm.SplashScreenManager1.ShowWaitForm()
+
+                Me._main.Cursor = Cursors.WaitCursor
+
+                Dim layoutList As New List(Of LayoutOM)
+
+                Dim guid As Guid = Guid.NewGuid
+                Dim layoutExpandCancelToken As Guid = Guid.NewGuid
+
+                guid = Me._main.__schematics_control._ptr_root.DisableRedraw
+                layoutExpandCancelToken = Me._main.__schematics_control._ptr_root.DisableLayout
+
+                Dim ind As Integer = _main.BeginUndo("Circuit details installation methods edit", True, False)
+
+                Dim applyErrorList As String = ""
+
+                For Each element As element In elements
+
+                    If Not element Is Nothing Then
+                        PDimportFunctions.SetWaitFormText("Applying:" & element.Description)
+                        If Not element.Parent Is Nothing AndAlso Not layoutList.Contains(element.Parent.ExtendedTag) Then
+                            layoutList.Add(element.Parent.ExtendedTag)
+                        End If
+
+                        If element.TreeNodeType = TreeNode.EnumTreeNodeType.cable Then
+
+
+                            If form.Selection.ContainsKey(element.CableActualCode) Then
+
+                                Me._main.FinalCircuitEditorForGrid.FromCableChange = True
+                                Me._main.FinalCircuitEditorForGrid.this = element
+                                Me._main.FinalCircuitEditorForGrid.Dialog1_Load()
+                                ' Category 0 selects the first entry. Otherwise the category's
+                                ' position in the editor's Categories is used, falling back to the
+                                ' first entry. Example: Categories 1, 3, 4 with category 3 give
+                                ' index 1; category 2 gives 0.
+                                If form.Category = 0 Then
+                                    Me._main.FinalCircuitEditorForGrid.ComboBoxMethodCategory.SelectedIndex = 0
+                                Else
+                                    Dim ind0 As Integer = Me._main.FinalCircuitEditorForGrid.Categories.IndexOf(form.Category)
+                                    If ind0 = -1 Then ind0 = 0
+                                    Me._main.FinalCircuitEditorForGrid.ComboBoxMethodCategory.SelectedIndex = ind0
+                                End If
+
+                                Dim m As String = form.Selection(element.CableActualCode)
+                                Dim info_code = methods(m)("info_code")
+
+                                Dim ii As Integer = 0
+                                ' Methods are matched by info_code rather than by key, so a method
+                                ' listed under another key with the same info_code still matches.
+                                ' If none matches, ComboBox2 keeps the index it already had and
+                                ' Button1_Click still applies.
+                                For Each mm As String In Me._main.FinalCircuitEditorForGrid.MethodCodes
+                                    Dim info_code2 = methods(mm)("info_code")
+
+                                    If info_code = info_code2 Then
+                                        Me._main.FinalCircuitEditorForGrid.ComboBox2.SelectedIndex = ii
+                                        Exit For
+                                    End If
+
+                                    ii += 1
+
+                                Next
+
+                                ' Conduit or trunking details are copied only when
+                                ' CheckBoxDefineDetails is checked. Conduit wins when both are
+                                ' set.
+                                If form.InstallationMethodSelector1.CheckBoxDefineDetails.Checked Then
+
+
+                                    If form.InstallationMethodSelector1.hasConduit OrElse
+                                form.InstallationMethodSelector1.hasTrunking Then
+                                        Me._main.FinalCircuitEditorForGrid.InstallationSettingsCombo.SelectedIndex = form.InstallationMethodSelector1.InstallationSettingsCombo.SelectedIndex
+                                        If form.InstallationMethodSelector1.hasConduit Then
+                                            ' Only the item's presence is checked; the dialog's
+                                            ' index is then copied, so both conduit lists must
+                                            ' hold their items in the same order.
+                                            If Me._main.FinalCircuitEditorForGrid.ComboBox16.Items.IndexOf(form.InstallationMethodSelector1.ComboBox16.SelectedItem) >= 0 Then
+                                                Me._main.FinalCircuitEditorForGrid.ComboBox16.SelectedIndex = form.InstallationMethodSelector1.ComboBox16.SelectedIndex
+                                            End If
+
+                                            ' Light or heavy and bends are copied by index without
+                                            ' checking the editor's lists.
+                                            Me._main.FinalCircuitEditorForGrid.ComboBox19.SelectedIndex = form.InstallationMethodSelector1.ComboboxLightHeavy.SelectedIndex
+                                            Me._main.FinalCircuitEditorForGrid.ComboBox17.SelectedIndex = form.InstallationMethodSelector1.ComboboxBends.SelectedIndex
+                                        ElseIf form.InstallationMethodSelector1.hasTrunking Then
+
+                                            If Me._main.FinalCircuitEditorForGrid.ComboBox18.Items.IndexOf(form.InstallationMethodSelector1.ComboBox18.SelectedItem) >= 0 Then
+                                                Me._main.FinalCircuitEditorForGrid.ComboBox18.SelectedIndex = form.InstallationMethodSelector1.ComboBox18.SelectedIndex
+                                            End If
+
+                                        End If
+                                    End If
+                                End If
+
+                                Me._main.FinalCircuitEditorForGrid.Button1_Click(Nothing, Nothing)
+                            Else
+                                applyErrorList &= element.GetDescriptionWithParent(False) & vbNewLine
+
+                            End If
+
+                        ElseIf element.TreeNodeType = TreeNode.EnumTreeNodeType.db Then
+
+                            If form.Selection.ContainsKey(element.CableActualCode) Then
+                                Me._main.DBCircuitEditor1.FromCableChange = True
+                                Me._main.DBCircuitEditor1.this = element
+                                Me._main.DBCircuitEditor1.Dialog1_Load()
+
+                                If form.Category = 0 Then
+                                    Me._main.DBCircuitEditor1.ComboBoxMethodCategory.SelectedIndex = 0
+                                Else
+                                    Dim ind0 As Integer = Me._main.DBCircuitEditor1.Categories.IndexOf(form.Category)
+                                    If ind0 = -1 Then ind0 = 0
+                                    Me._main.DBCircuitEditor1.ComboBoxMethodCategory.SelectedIndex = ind0
+                                End If
+
+                                Dim m As String = form.Selection(element.CableActualCode)
+                                Dim info_code = methods(m)("info_code")
+
+                                Dim ii As Integer = 0
+                                For Each mm As String In Me._main.DBCircuitEditor1.MethodCodes
+                                    Dim info_code2 = methods(mm)("info_code")
+
+                                    If info_code = info_code2 Then
+                                        Me._main.DBCircuitEditor1.ComboBox2.SelectedIndex = ii
+                                        Exit For
+                                    End If
+
+                                    ii += 1
+
+                                Next
+                                If form.InstallationMethodSelector1.CheckBoxDefineDetails.Checked Then
+                                    If form.InstallationMethodSelector1.hasConduit OrElse
+                                form.InstallationMethodSelector1.hasTrunking Then
+                                        Me._main.DBCircuitEditor1.InstallationSettingsCombo.SelectedIndex = form.InstallationMethodSelector1.InstallationSettingsCombo.SelectedIndex
+                                        If form.InstallationMethodSelector1.hasConduit Then
+                                            ' The DB editor holds the conduit list in ComboBox11,
+                                            ' not ComboBox16.
+                                            If Me._main.DBCircuitEditor1.ComboBox11.Items.IndexOf(form.InstallationMethodSelector1.ComboBox16.SelectedItem) >= 0 Then
+                                                Me._main.DBCircuitEditor1.ComboBox11.SelectedIndex = form.InstallationMethodSelector1.ComboBox16.SelectedIndex
+                                            End If
+
+                                            Me._main.DBCircuitEditor1.ComboBox19.SelectedIndex = form.InstallationMethodSelector1.ComboboxLightHeavy.SelectedIndex
+                                            Me._main.DBCircuitEditor1.ComboBox17.SelectedIndex = form.InstallationMethodSelector1.ComboboxBends.SelectedIndex
+                                        ElseIf form.InstallationMethodSelector1.hasTrunking Then
+                                            If Me._main.DBCircuitEditor1.ComboBox18.Items.IndexOf(form.InstallationMethodSelector1.ComboBox18.SelectedItem) >= 0 Then
+                                                Me._main.DBCircuitEditor1.ComboBox18.SelectedIndex = form.InstallationMethodSelector1.ComboBox18.SelectedIndex
+                                            End If
+
+                                        End If
+                                    End If
+                                End If
+
+
+                                Me._main.DBCircuitEditor1.Button1_Click(Nothing, Nothing)
+                                Me._main.DBCircuitEditor1.FromCableChange = False
+
+                            Else
+                                applyErrorList &= element.GetDescriptionWithParent(False) & vbNewLine
+                            End If
+
+                        End If
+                    End If
+
+
+                Next
+
+
+                ' The warning is shown while the undo step is still open. The remaining circuits
+                ' have already been applied and stay in that step.
+                If Not applyErrorList Is Nothing AndAlso applyErrorList.Length > 0 Then
+                    MessageBox.Show("The changes cannot be applied to the circuits below: " & vbNewLine & applyErrorList,
+                                    "Warning",
+                                    MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                End If
+
+
+                Me._main.__schematics_control._ptr_root.EnableLayout(layoutExpandCancelToken)
+                Me._main.EndUndo(ind)
+
+                Me._main.BypasCircuitDetails = True
+                Me._main.updatecalcs(False)
+                Me._main.is_save()
+
+                Me._main.TreeView1_AfterSelect(Me, New TreeViewEventArgs(Me._main.TreeView1.SelectedNode))
+
+                Me._main.BypasCircuitDetails = False
+                Me._main.__schematics_control._ptr_root.EnableRedraw(guid, True)
+
+                SetSelections(elements, dgv, False)
+
+                If _MainForm.SplashScreenManager1.IsSplashFormVisible Then
+                    _MainForm.SplashScreenManager1.CloseWaitForm()
+                End If
+                Me._main._schematics_control._ptr_root._force_call_garbage_collector()
+
+                Me._main.Cursor = Cursors.Default
+
+
+            End If
+        End If
+
+
+    End Sub
+
+End Class

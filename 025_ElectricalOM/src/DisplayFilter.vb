@@ -1,0 +1,15 @@
+Public Enum LicenseType
+    [Demo] = 0
+    [AnnualUltimate] = 1
+    [AnnualProfessional] = 2
+    [PayAsYouGo] = 3
+End Enum
+
+Public Enum LicenseMethod
+    ''' <summary>
+    ''' An uninitialised LicenseMethod holds 0, meaning Demo; NotSet must be assigned explicitly.
+    ''' </summary>
+    NotSet = -1
+    Demo = 0
+    Licensed = 1
+End Enum

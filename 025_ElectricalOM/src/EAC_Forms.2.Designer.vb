@@ -1,0 +1,55 @@
+Partial Class EAC_Forms
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton16 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton17 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TabControl3 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage8 As System.Windows.Forms.TabPage
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents TextBoxEngEtek As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxEngHMY As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents TextBoxEngKVA As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents TextBoxEngTel As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Public WithEvents TextBoxEngName As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxEngPC As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxEngAddress As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxEngOffice As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents TabPage9 As System.Windows.Forms.TabPage
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxContructorKVA As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxContructorTel As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Public WithEvents TextBoxContructorName As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxContructorPC As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxContructorAddress As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents TextBoxContructorHMY As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxContructorOffice As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents TabPage10 As System.Windows.Forms.TabPage
+    Friend WithEvents TextBoxProjectId As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxProjectPC As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents ComboBoxProjectDistrict As System.Windows.Forms.ComboBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
+End Class

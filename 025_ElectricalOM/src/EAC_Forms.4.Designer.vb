@@ -1,0 +1,56 @@
+Partial Class EAC_Forms
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents CheckBox_G_Alternations As CheckBox
+    Friend WithEvents Label26 As Label
+    Public WithEvents TextBoxEICR_D2 As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label29 As Label
+    Public WithEvents TextBoxEICR_D1 As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label28 As Label
+    Friend WithEvents TabPage6 As TabPage
+    Friend WithEvents Label34 As Label
+    Friend WithEvents DataGridViewObservations As DataGridView
+    Friend WithEvents CheckBoxEICR_Observations As CheckBox
+    Friend WithEvents DataGridViewTextBoxColumn1 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewComboBoxColumn1 As DataGridViewComboBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As DataGridViewTextBoxColumn
+    Friend WithEvents Column1 As DataGridViewTextBoxColumn
+    Friend WithEvents EICR_OBS_NUMBER As DataGridViewTextBoxColumn
+    Friend WithEvents EICR_OBS_COMMENTS As DataGridViewTextBoxColumn
+    Friend WithEvents EICR_CODE As DataGridViewComboBoxColumn
+    Friend WithEvents TabPageSubmition As TabPage
+    Friend WithEvents TabControlSubmition As TabControl
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents RadioButton_707_pv As RadioButton
+    Friend WithEvents RadioButton_707_house As RadioButton
+    Friend WithEvents TabPageSubmitBuilding As TabPage
+    Friend WithEvents Label39 As Label
+    Friend WithEvents TextBox707_tel As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Label38 As Label
+    Friend WithEvents TextBox707_Idioktitis As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents GroupBox5 As GroupBox
+    Friend WithEvents RadioButton_707_overtime_no_weekend As RadioButton
+    Friend WithEvents RadioButton_707_overtime_weekend As RadioButton
+    Friend WithEvents GroupBox4 As GroupBox
+    Friend WithEvents RadioButton_707_yes_overtime As RadioButton
+    Friend WithEvents RadioButton_707_no_overtime As RadioButton
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents Label40 As Label
+    Friend WithEvents TextBox707_email As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents ToolStripButton707 As ToolStripButton
+    Friend WithEvents GroupBox6 As GroupBox
+    Friend WithEvents RadioButton_707_sign_meletitis As RadioButton
+    Friend WithEvents RadioButton_707_sign_hlektrologos As RadioButton
+    Friend WithEvents Label41 As Label
+    Friend WithEvents TextBox707_notes As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents Button1 As Button
+    Friend WithEvents CheckBoxSubmit7 As CheckBox
+    Friend WithEvents CheckBoxSubmit6 As CheckBox
+    Friend WithEvents CheckBoxSubmit5 As CheckBox
+    Friend WithEvents CheckBoxSubmit4 As CheckBox
+    Friend WithEvents CheckBoxSubmit3 As CheckBox
+    Friend WithEvents CheckBoxSubmit2 As CheckBox
+    Friend WithEvents CheckBoxSubmit1 As CheckBox
+End Class

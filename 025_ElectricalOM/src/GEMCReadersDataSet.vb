@@ -1,0 +1,7 @@
+Partial Class GEMCReadersDataSet
+
+    Partial Public Class TopFrameDataTable
+
+    End Class
+
+End Class

@@ -1,0 +1,19 @@
+Public Class MotorStartingProfileEditor
+
+    ''' <summary>
+    ''' OK_Button has no DialogResult of its own, so it must be set here.
+    ''' </summary>
+    Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
+
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
+
+    End Sub
+
+    Private Sub Cancel_Button_Click(sender As Object, e As EventArgs) Handles Cancel_Button.Click
+
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Close()
+
+    End Sub
+End Class

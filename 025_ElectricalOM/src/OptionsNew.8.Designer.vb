@@ -1,0 +1,53 @@
+Partial Class OptionsNew
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabPageSelecivity As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageFaultLevels As System.Windows.Forms.TabPage
+    Public WithEvents CheckBoxSelectivityLetThroughEnergy As System.Windows.Forms.CheckBox
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents CheckBoxRCD41_5 As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents PictureBoxFrame As System.Windows.Forms.PictureBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Public WithEvents RadioButtonUseMinisc As System.Windows.Forms.RadioButton
+    Public WithEvents RadioButtonUseMaxIsc As System.Windows.Forms.RadioButton
+    Public WithEvents CheckBoxEarthFaultSelectivity As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Public WithEvents CheckBoxNoEnergyBasedSelectivity As System.Windows.Forms.CheckBox
+    Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents PictureBox7 As System.Windows.Forms.PictureBox
+    Public WithEvents CheckBoxSWACPCEffect As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxForceDeactivate As System.Windows.Forms.CheckBox
+    Public WithEvents CheckBoxEnableCurrentLimitingArcFlash As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxPrintInactiveSourceWithNotFade As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents GroupBox9 As GroupBox
+    Friend WithEvents GroupBox10 As GroupBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents Label17 As Label
+    Public WithEvents NumericUpDownArcRelay As NumericUpDownNoScroll
+    Public WithEvents CheckBoxArcRelay As CheckBox
+    Public WithEvents NumericUpDownArcElectronic As NumericUpDownNoScroll
+    Public WithEvents CheckBoxArcElectronic As CheckBox
+    Friend WithEvents Label18 As Label
+    Public WithEvents NumericUpDownArcFuses As NumericUpDownNoScroll
+    Public WithEvents CheckBoxArcFuses As CheckBox
+    Friend WithEvents PictureBox8 As PictureBox
+    Friend WithEvents GroupBoxVALVANIX As GroupBox
+    Friend WithEvents CheckBoxVALVANIXCheckCableSizeBasedOnTCL As CheckBox
+    Friend WithEvents CheckBoxVALVANIXSpareLoadsToTCL As CheckBox
+    Friend WithEvents Button12 As Button
+    Friend WithEvents CheckBoxSwitchboardWaysLikeDB As CheckBox
+    Public WithEvents CheckBoxLSZHCable As CheckBox
+    Friend WithEvents Label22 As Label
+    Friend WithEvents PictureBox9 As PictureBox
+    Friend WithEvents CheckBoxVDHarmonics As CheckBox
+    Friend WithEvents NumericUpDownArcWorkingDistanceHV As NumericUpDownNoScroll
+    Friend WithEvents Label23 As Label
+End Class

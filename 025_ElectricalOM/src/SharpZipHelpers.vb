@@ -1,0 +1,64 @@
+Imports System.Collections.Generic
+Imports System.IO
+Imports SharpCompress.Archives
+Imports SharpCompress.Archives.Zip
+Imports SharpCompress.Common
+Imports SharpCompress.Writers
+
+Public NotInheritable Class SharpZipHelpers
+    Private Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' Budowanie archiwum z listy plików w sposób atomowy.
+    ''' </summary>
+    Public Shared Sub CreateZipAtomic(zipPath As String, files As List(Of String))
+        If files Is Nothing Then Throw New ArgumentNullException(NameOf(files))
+
+        ' A unique temp name means a failed write never touches zipPath; the target is replaced
+        ' only after the archive is fully written.
+        Dim tmp As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".zip")
+
+        Dim writerOptions As New WriterOptions(CompressionType.Deflate) With {.LeaveStreamOpen = False, .CompressionLevel = 1}
+
+        Using fs As FileStream = File.Create(tmp)
+            Using writer = WriterFactory.OpenWriter(fs, ArchiveType.Zip, writerOptions)
+                For Each fileName In files
+                    Try
+                        ' A listed file that does not exist is skipped without an entry or an
+                        ' error.
+                        If File.Exists(fileName) Then
+                            Using fsIn As FileStream = File.OpenRead(fileName)
+                                ' Entries are stored flat under the bare file name, so folder
+                                ' structure is not kept.
+                                writer.Write(Path.GetFileName(fileName), fsIn, Nothing)
+                            End Using
+                        End If
+                    Catch ex As Exception
+
+                        MessageBox.Show("Error saving: " & ex.Message)
+                        Try
+                            fs.Close()
+                        Catch
+                        End Try
+
+                        If File.Exists(tmp) Then
+                            Try
+                                File.Delete(tmp)
+                            Catch
+                            End Try
+                        End If
+
+                        ' The temp file has been deleted, so rethrowing leaves zipPath exactly as
+                        ' it was.
+                        Throw
+                    End Try
+                Next
+            End Using
+        End Using
+
+        ' File.Move throws if the target exists, so the old archive is deleted first.
+        If File.Exists(zipPath) Then File.Delete(zipPath)
+        File.Move(tmp, zipPath)
+    End Sub
+End Class

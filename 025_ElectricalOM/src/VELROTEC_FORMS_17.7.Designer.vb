@@ -1,0 +1,485 @@
+Partial Class VELROTEC_FORMS_17
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponentPart7()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(VELROTEC_FORMS_17))
+        TextBox200.TabIndex = 36
+        TextBox191.BackColor = Color.LightBlue
+        TextBox191.BorderStyle = BorderStyle.None
+        TextBox191.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox191.Location = New Point(233, 1026)
+        TextBox191.Name = "TextBox191"
+        TextBox191.Size = New Size(145, 13)
+        TextBox191.TabIndex = 35
+        TextBox188.BackColor = Color.LightBlue
+        TextBox188.BorderStyle = BorderStyle.None
+        TextBox188.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox188.Location = New Point(183, 1005)
+        TextBox188.Name = "TextBox188"
+        TextBox188.Size = New Size(195, 13)
+        TextBox188.TabIndex = 34
+        TextBox187.BackColor = Color.LightBlue
+        TextBox187.BorderStyle = BorderStyle.None
+        TextBox187.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox187.Location = New Point(183, 980)
+        TextBox187.Name = "TextBox187"
+        TextBox187.Size = New Size(195, 13)
+        TextBox187.TabIndex = 33
+        TextBox186.BackColor = Color.LightBlue
+        TextBox186.BorderStyle = BorderStyle.None
+        TextBox186.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox186.Location = New Point(177, 954)
+        TextBox186.Name = "TextBox186"
+        TextBox186.Size = New Size(201, 13)
+        TextBox186.TabIndex = 32
+        TextBox185.BackColor = Color.LightBlue
+        TextBox185.BorderStyle = BorderStyle.None
+        TextBox185.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox185.Location = New Point(123, 931)
+        TextBox185.Name = "TextBox185"
+        TextBox185.Size = New Size(255, 13)
+        TextBox185.TabIndex = 31
+        TextBox184.BackColor = Color.LightBlue
+        TextBox184.BorderStyle = BorderStyle.None
+        TextBox184.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox184.Location = New Point(304, 903)
+        TextBox184.Name = "TextBox184"
+        TextBox184.Size = New Size(74, 13)
+        TextBox184.TabIndex = 30
+        TextBox183.BackColor = Color.LightBlue
+        TextBox183.BorderStyle = BorderStyle.None
+        TextBox183.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox183.Location = New Point(311, 875)
+        TextBox183.Name = "TextBox183"
+        TextBox183.Size = New Size(45, 13)
+        TextBox183.TabIndex = 29
+        TextBox182.BackColor = Color.LightBlue
+        TextBox182.BorderStyle = BorderStyle.None
+        TextBox182.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox182.Location = New Point(163, 875)
+        TextBox182.Name = "TextBox182"
+        TextBox182.Size = New Size(67, 13)
+        TextBox182.TabIndex = 28
+        TextBox181.BackColor = Color.LightBlue
+        TextBox181.BorderStyle = BorderStyle.None
+        TextBox181.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox181.Location = New Point(64, 644)
+        TextBox181.Multiline = True
+        TextBox181.Name = "TextBox181"
+        TextBox181.Size = New Size(661, 78)
+        TextBox181.TabIndex = 27
+        TextBox179.BackColor = Color.LightBlue
+        TextBox179.BorderStyle = BorderStyle.None
+        TextBox179.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox179.Location = New Point(64, 578)
+        TextBox179.Multiline = True
+        TextBox179.Name = "TextBox179"
+        TextBox179.Size = New Size(661, 36)
+        TextBox179.TabIndex = 26
+        TextBox178.BackColor = Color.LightBlue
+        TextBox178.BorderStyle = BorderStyle.None
+        TextBox178.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox178.Location = New Point(585, 463)
+        TextBox178.Name = "TextBox178"
+        TextBox178.Size = New Size(121, 13)
+        TextBox178.TabIndex = 25
+        TextBox177.BackColor = Color.LightBlue
+        TextBox177.BorderStyle = BorderStyle.None
+        TextBox177.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox177.Location = New Point(584, 434)
+        TextBox177.Name = "TextBox177"
+        TextBox177.Size = New Size(35, 13)
+        TextBox177.TabIndex = 24
+        TextBox176.BackColor = Color.LightBlue
+        TextBox176.BorderStyle = BorderStyle.None
+        TextBox176.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox176.Location = New Point(671, 416)
+        TextBox176.Name = "TextBox176"
+        TextBox176.Size = New Size(35, 13)
+        TextBox176.TabIndex = 23
+        TextBox175.BackColor = Color.LightBlue
+        TextBox175.BorderStyle = BorderStyle.None
+        TextBox175.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox175.Location = New Point(671, 391)
+        TextBox175.Name = "TextBox175"
+        TextBox175.Size = New Size(35, 13)
+        TextBox175.TabIndex = 22
+        TextBox174.BackColor = Color.LightBlue
+        TextBox174.BorderStyle = BorderStyle.None
+        TextBox174.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox174.Location = New Point(441, 368)
+        TextBox174.Name = "TextBox174"
+        TextBox174.Size = New Size(284, 13)
+        TextBox174.TabIndex = 21
+        CheckBox18.AutoSize = True
+        CheckBox18.BackColor = Color.White
+        CheckBox18.FlatStyle = FlatStyle.Flat
+        CheckBox18.Location = New Point(706, 323)
+        CheckBox18.Name = "CheckBox18"
+        CheckBox18.Size = New Size(12, 11)
+        CheckBox18.TabIndex = 20
+        CheckBox18.UseVisualStyleBackColor = False
+        CheckBox17.AutoSize = True
+        CheckBox17.BackColor = Color.White
+        CheckBox17.FlatStyle = FlatStyle.Flat
+        CheckBox17.Location = New Point(642, 323)
+        CheckBox17.Name = "CheckBox17"
+        CheckBox17.Size = New Size(12, 11)
+        CheckBox17.TabIndex = 19
+        CheckBox17.UseVisualStyleBackColor = False
+        CheckBox16.AutoSize = True
+        CheckBox16.BackColor = Color.White
+        CheckBox16.FlatStyle = FlatStyle.Flat
+        CheckBox16.Location = New Point(578, 323)
+        CheckBox16.Name = "CheckBox16"
+        CheckBox16.Size = New Size(12, 11)
+        CheckBox16.TabIndex = 18
+        CheckBox16.UseVisualStyleBackColor = False
+        CheckBox15.AutoSize = True
+        CheckBox15.BackColor = Color.White
+        CheckBox15.FlatStyle = FlatStyle.Flat
+        CheckBox15.Location = New Point(514, 323)
+        CheckBox15.Name = "CheckBox15"
+        CheckBox15.Size = New Size(12, 11)
+        CheckBox15.TabIndex = 17
+        CheckBox15.UseVisualStyleBackColor = False
+        TextBox173.BackColor = Color.LightBlue
+        TextBox173.BorderStyle = BorderStyle.None
+        TextBox173.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox173.Location = New Point(267, 503)
+        TextBox173.Name = "TextBox173"
+        TextBox173.Size = New Size(124, 13)
+        TextBox173.TabIndex = 16
+        TextBox172.BackColor = Color.LightBlue
+        TextBox172.BorderStyle = BorderStyle.None
+        TextBox172.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox172.Location = New Point(267, 463)
+        TextBox172.Name = "TextBox172"
+        TextBox172.Size = New Size(124, 13)
+        TextBox172.TabIndex = 16
+        TextBox171.BackColor = Color.LightBlue
+        TextBox171.BorderStyle = BorderStyle.None
+        TextBox171.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox171.Location = New Point(124, 343)
+        TextBox171.Multiline = True
+        TextBox171.Name = "TextBox171"
+        TextBox171.Size = New Size(299, 79)
+        TextBox171.TabIndex = 15
+        TextBox151.BackColor = Color.LightBlue
+        TextBox151.BorderStyle = BorderStyle.None
+        TextBox151.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox151.Location = New Point(125, 318)
+        TextBox151.Name = "TextBox151"
+        TextBox151.Size = New Size(298, 13)
+        TextBox151.TabIndex = 14
+        TextBox150.BackColor = Color.LightBlue
+        TextBox150.BorderStyle = BorderStyle.None
+        TextBox150.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox150.Location = New Point(175, 240)
+        TextBox150.Multiline = True
+        TextBox150.Name = "TextBox150"
+        TextBox150.Size = New Size(549, 39)
+        TextBox150.TabIndex = 13
+        TextBox134.BackColor = Color.LightBlue
+        TextBox134.BorderStyle = BorderStyle.None
+        TextBox134.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox134.Location = New Point(439, 184)
+        TextBox134.Name = "TextBox134"
+        TextBox134.Size = New Size(285, 13)
+        TextBox134.TabIndex = 12
+        TextBox135.BackColor = Color.LightBlue
+        TextBox135.BorderStyle = BorderStyle.None
+        TextBox135.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox135.Location = New Point(438, 167)
+        TextBox135.Name = "TextBox135"
+        TextBox135.Size = New Size(285, 13)
+        TextBox135.TabIndex = 11
+        TextBox136.BackColor = Color.LightBlue
+        TextBox136.BorderStyle = BorderStyle.None
+        TextBox136.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox136.Location = New Point(438, 150)
+        TextBox136.Name = "TextBox136"
+        TextBox136.Size = New Size(285, 13)
+        TextBox136.TabIndex = 10
+        TextBox137.BackColor = Color.LightBlue
+        TextBox137.BorderStyle = BorderStyle.None
+        TextBox137.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox137.Location = New Point(124, 184)
+        TextBox137.Name = "TextBox137"
+        TextBox137.Size = New Size(213, 13)
+        TextBox137.TabIndex = 9
+        TextBox138.BackColor = Color.LightBlue
+        TextBox138.BorderStyle = BorderStyle.None
+        TextBox138.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox138.Location = New Point(124, 167)
+        TextBox138.Name = "TextBox138"
+        TextBox138.Size = New Size(213, 13)
+        TextBox138.TabIndex = 8
+        TextBox139.BackColor = Color.LightBlue
+        TextBox139.BorderStyle = BorderStyle.None
+        TextBox139.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox139.Location = New Point(124, 150)
+        TextBox139.Name = "TextBox139"
+        TextBox139.Size = New Size(213, 13)
+        TextBox139.TabIndex = 7
+        Panel_3.BackColor = Color.White
+        Panel_3.BackgroundImage = CType(resources.GetObject("Panel_3.BackgroundImage"), Image)
+        Panel_3.BorderStyle = BorderStyle.Fixed3D
+        Panel_3.Controls.Add(TextBox106)
+        Panel_3.Controls.Add(TextBox107)
+        Panel_3.Controls.Add(TextBox105)
+        Panel_3.Controls.Add(TextBox104)
+        Panel_3.Controls.Add(TextBox103)
+        Panel_3.Controls.Add(TextBox20)
+        Panel_3.Controls.Add(TextBox15)
+        Panel_3.Controls.Add(TextBox199)
+        Panel_3.Controls.Add(TextBox198)
+        Panel_3.Controls.Add(TextBox197)
+        Panel_3.Controls.Add(TextBox196)
+        Panel_3.Controls.Add(TextBox195)
+        Panel_3.Controls.Add(TextBox194)
+        Panel_3.Controls.Add(TextBox3)
+        Panel_3.Controls.Add(TextBox2)
+        Panel_3.Controls.Add(TextBox1)
+        Panel_3.Controls.Add(TextBox21)
+        Panel_3.Controls.Add(TextBox22)
+        Panel_3.Controls.Add(TextBox23)
+        Panel_3.Controls.Add(TextBox24)
+        Panel_3.Controls.Add(TextBox19)
+        Panel_3.Controls.Add(TextBox18)
+        Panel_3.Controls.Add(TextBox17)
+        Panel_3.Controls.Add(TextBox16)
+        Panel_3.Controls.Add(TextBox14)
+        Panel_3.Controls.Add(TextBox13)
+        Panel_3.Controls.Add(TextBox12)
+        Panel_3.Controls.Add(TextBox11)
+        Panel_3.Controls.Add(TextBox10)
+        Panel_3.Controls.Add(TextBox9)
+        Panel_3.Controls.Add(TextBox8)
+        Panel_3.Controls.Add(TextBox7)
+        Panel_3.Controls.Add(TextBox6)
+        Panel_3.Controls.Add(TextBox5)
+        Panel_3.Controls.Add(TextBox4)
+        Panel_3.Controls.Add(CheckBox3)
+        Panel_3.Controls.Add(CheckBox2)
+        Panel_3.Controls.Add(CheckBox1)
+        Panel_3.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        Panel_3.Location = New Point(515, 324)
+        Panel_3.Name = "Panel_3"
+        Panel_3.Size = New Size(793, 1122)
+        Panel_3.TabIndex = 1
+        Panel_3.Visible = False
+        TextBox106.BackColor = Color.LightBlue
+        TextBox106.BorderStyle = BorderStyle.None
+        TextBox106.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox106.Location = New Point(478, 1032)
+        TextBox106.Name = "TextBox106"
+        TextBox106.Size = New Size(268, 13)
+        TextBox106.TabIndex = 38
+        TextBox107.BackColor = Color.LightBlue
+        TextBox107.BorderStyle = BorderStyle.None
+        TextBox107.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox107.Location = New Point(478, 1013)
+        TextBox107.Name = "TextBox107"
+        TextBox107.Size = New Size(269, 13)
+        TextBox107.TabIndex = 37
+        TextBox105.BackColor = Color.LightBlue
+        TextBox105.BorderStyle = BorderStyle.None
+        TextBox105.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox105.Location = New Point(481, 984)
+        TextBox105.Name = "TextBox105"
+        TextBox105.Size = New Size(268, 13)
+        TextBox105.TabIndex = 36
+        TextBox104.BackColor = Color.LightBlue
+        TextBox104.BorderStyle = BorderStyle.None
+        TextBox104.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox104.Location = New Point(146, 1012)
+        TextBox104.Name = "TextBox104"
+        TextBox104.Size = New Size(154, 13)
+        TextBox104.TabIndex = 35
+        TextBox103.BackColor = Color.LightBlue
+        TextBox103.BorderStyle = BorderStyle.None
+        TextBox103.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox103.Location = New Point(142, 984)
+        TextBox103.Name = "TextBox103"
+        TextBox103.Size = New Size(189, 13)
+        TextBox103.TabIndex = 34
+        TextBox20.BackColor = Color.LightBlue
+        TextBox20.BorderStyle = BorderStyle.None
+        TextBox20.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox20.Location = New Point(48, 883)
+        TextBox20.Name = "TextBox20"
+        TextBox20.Size = New Size(692, 13)
+        TextBox20.TabIndex = 29
+        TextBox15.BackColor = Color.LightBlue
+        TextBox15.BorderStyle = BorderStyle.None
+        TextBox15.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox15.Location = New Point(54, 609)
+        TextBox15.Name = "TextBox15"
+        TextBox15.Size = New Size(692, 13)
+        TextBox15.TabIndex = 24
+        TextBox199.BackColor = Color.LightBlue
+        TextBox199.BorderStyle = BorderStyle.None
+        TextBox199.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox199.Location = New Point(481, 224)
+        TextBox199.Name = "TextBox199"
+        TextBox199.Size = New Size(265, 13)
+        TextBox199.TabIndex = 6
+        TextBox198.BackColor = Color.LightBlue
+        TextBox198.BorderStyle = BorderStyle.None
+        TextBox198.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox198.Location = New Point(481, 203)
+        TextBox198.Name = "TextBox198"
+        TextBox198.Size = New Size(265, 13)
+        TextBox198.TabIndex = 5
+        TextBox197.BackColor = Color.LightBlue
+        TextBox197.BorderStyle = BorderStyle.None
+        TextBox197.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox197.Location = New Point(481, 182)
+        TextBox197.Name = "TextBox197"
+        TextBox197.Size = New Size(265, 13)
+        TextBox197.TabIndex = 4
+        TextBox196.BackColor = Color.LightBlue
+        TextBox196.BorderStyle = BorderStyle.None
+        TextBox196.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox196.Location = New Point(97, 224)
+        TextBox196.Name = "TextBox196"
+        TextBox196.Size = New Size(285, 13)
+        TextBox196.TabIndex = 3
+        TextBox195.BackColor = Color.LightBlue
+        TextBox195.BorderStyle = BorderStyle.None
+        TextBox195.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox195.Location = New Point(98, 204)
+        TextBox195.Name = "TextBox195"
+        TextBox195.Size = New Size(285, 13)
+        TextBox195.TabIndex = 2
+        TextBox194.BackColor = Color.LightBlue
+        TextBox194.BorderStyle = BorderStyle.None
+        TextBox194.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox194.Location = New Point(97, 183)
+        TextBox194.Name = "TextBox194"
+        TextBox194.Size = New Size(285, 13)
+        TextBox194.TabIndex = 1
+        TextBox3.BackColor = Color.LightBlue
+        TextBox3.BorderStyle = BorderStyle.None
+        TextBox3.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox3.Location = New Point(150, 329)
+        TextBox3.Name = "TextBox3"
+        TextBox3.Size = New Size(287, 13)
+        TextBox3.TabIndex = 9
+        TextBox2.BackColor = Color.LightBlue
+        TextBox2.BorderStyle = BorderStyle.None
+        TextBox2.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox2.Location = New Point(150, 315)
+        TextBox2.Name = "TextBox2"
+        TextBox2.Size = New Size(287, 13)
+        TextBox2.TabIndex = 8
+        TextBox1.BackColor = Color.LightBlue
+        TextBox1.BorderStyle = BorderStyle.None
+        TextBox1.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox1.Location = New Point(150, 301)
+        TextBox1.Name = "TextBox1"
+        TextBox1.Size = New Size(287, 13)
+        TextBox1.TabIndex = 7
+        TextBox21.BackColor = Color.LightBlue
+        TextBox21.BorderStyle = BorderStyle.None
+        TextBox21.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox21.Location = New Point(481, 966)
+        TextBox21.Name = "TextBox21"
+        TextBox21.Size = New Size(269, 13)
+        TextBox21.TabIndex = 33
+        TextBox22.BackColor = Color.LightBlue
+        TextBox22.BorderStyle = BorderStyle.None
+        TextBox22.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox22.Location = New Point(262, 967)
+        TextBox22.Name = "TextBox22"
+        TextBox22.Size = New Size(106, 13)
+        TextBox22.TabIndex = 32
+        TextBox23.BackColor = Color.LightBlue
+        TextBox23.BorderStyle = BorderStyle.None
+        TextBox23.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox23.Location = New Point(286, 949)
+        TextBox23.Name = "TextBox23"
+        TextBox23.Size = New Size(78, 13)
+        TextBox23.TabIndex = 31
+        TextBox24.BackColor = Color.LightBlue
+        TextBox24.BorderStyle = BorderStyle.None
+        TextBox24.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox24.Location = New Point(128, 948)
+        TextBox24.Name = "TextBox24"
+        TextBox24.Size = New Size(88, 13)
+        TextBox24.TabIndex = 30
+        TextBox19.BackColor = Color.LightBlue
+        TextBox19.BorderStyle = BorderStyle.None
+        TextBox19.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox19.Location = New Point(481, 730)
+        TextBox19.Name = "TextBox19"
+        TextBox19.Size = New Size(265, 13)
+        TextBox19.TabIndex = 28
+        TextBox18.BackColor = Color.LightBlue
+        TextBox18.BorderStyle = BorderStyle.None
+        TextBox18.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox18.Location = New Point(481, 750)
+        TextBox18.Name = "TextBox18"
+        TextBox18.Size = New Size(265, 13)
+        TextBox18.TabIndex = 27
+        TextBox17.BackColor = Color.LightBlue
+        TextBox17.BorderStyle = BorderStyle.None
+        TextBox17.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox17.Location = New Point(479, 705)
+        TextBox17.Name = "TextBox17"
+        TextBox17.Size = New Size(267, 13)
+        TextBox17.TabIndex = 26
+        TextBox16.BackColor = Color.LightBlue
+        TextBox16.BorderStyle = BorderStyle.None
+        TextBox16.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox16.Location = New Point(146, 730)
+        TextBox16.Name = "TextBox16"
+        TextBox16.Size = New Size(172, 13)
+        TextBox16.TabIndex = 25
+        TextBox14.BackColor = Color.LightBlue
+        TextBox14.BorderStyle = BorderStyle.None
+        TextBox14.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox14.Location = New Point(479, 690)
+        TextBox14.Name = "TextBox14"
+        TextBox14.Size = New Size(267, 13)
+        TextBox14.TabIndex = 22
+        TextBox13.BackColor = Color.LightBlue
+        TextBox13.BorderStyle = BorderStyle.None
+        TextBox13.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox13.Location = New Point(294, 665)
+        TextBox13.Name = "TextBox13"
+        TextBox13.Size = New Size(66, 13)
+        TextBox13.TabIndex = 23
+        TextBox12.BackColor = Color.LightBlue
+        TextBox12.BorderStyle = BorderStyle.None
+        TextBox12.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox12.Location = New Point(133, 666)
+        TextBox12.Name = "TextBox12"
+        TextBox12.Size = New Size(69, 13)
+        TextBox12.TabIndex = 19
+        TextBox11.BackColor = Color.LightBlue
+        TextBox11.BorderStyle = BorderStyle.None
+        TextBox11.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox11.Location = New Point(48, 480)
+        TextBox11.Name = "TextBox11"
+        TextBox11.Size = New Size(698, 13)
+        TextBox11.TabIndex = 18
+        TextBox10.BackColor = Color.LightBlue
+        TextBox10.BorderStyle = BorderStyle.None
+        TextBox10.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox10.Location = New Point(268, 686)
+        TextBox10.Name = "TextBox10"
+        TextBox10.Size = New Size(92, 13)
+        TextBox10.TabIndex = 21
+        TextBox9.BackColor = Color.LightBlue
+        TextBox9.BorderStyle = BorderStyle.None
+        TextBox9.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(161, Byte))
+        TextBox9.Location = New Point(146, 704)
+        TextBox9.Name = "TextBox9"
+        TextBox9.Size = New Size(172, 13)
+
+    End Sub
+
+End Class

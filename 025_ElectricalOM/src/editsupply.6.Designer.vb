@@ -1,0 +1,54 @@
+Partial Class editsupply
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents NumericUpDown2 As NumericUpDown
+    Friend WithEvents Button5 As Button
+    Friend WithEvents ToolTip1 As ElectricalOMCommon.RegToolTip
+    Friend WithEvents Button6 As Button
+    Friend WithEvents NumericUpDown3 As NumericUpDown
+    Friend WithEvents Label47 As Label
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents ButtonCalcIsc As Button
+    Friend WithEvents NumericUpDownkVA As NumericUpDown
+    Friend WithEvents NumericUpDownZper As NumericUpDown
+    Friend WithEvents Label55 As Label
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents Button8 As Button
+    Friend WithEvents CheckBoxUseEarthingConductor As CheckBox
+    Friend WithEvents PictureBoxLoadCapacity As PictureBox
+    Friend WithEvents TextBox2 As TextBox
+    Friend WithEvents Label58 As Label
+    Friend WithEvents RadioButton4 As RadioButton
+    Friend WithEvents RadioButton3 As RadioButton
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents RadioButton5 As RadioButton
+    Friend WithEvents PictureBoxReg411_3_1_2 As PictureBox
+    Friend WithEvents PictureBox6 As PictureBox
+    Friend WithEvents PictureBox5 As PictureBox
+    Friend WithEvents Label59 As Label
+    Friend WithEvents PictureBox9 As PictureBox
+    Friend WithEvents ComboBox8 As ComboBox
+    Friend WithEvents Label60 As Label
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPageEarthing As System.Windows.Forms.TabPage
+    Friend WithEvents TabPagePremises As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageSupplyMethod As System.Windows.Forms.TabPage
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents PictureBoxEarthConductorAdiabatic As System.Windows.Forms.PictureBox
+    Friend WithEvents SystemDetailsControl1 As ElectricalOM.SystemDetailsControl
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents CableSelectionControlEarthingConductor As CableSelectionControl
+    Friend WithEvents ProtectiveDeviceSelectorControlEAC As ProtectiveDeviceSelectorControl
+    Friend WithEvents GroupBoxEACProtection As System.Windows.Forms.GroupBox
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBoxUseEACProtection As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPageOthers As TabPage
+    Friend WithEvents CheckBoxMeterTail As CheckBox
+    Friend WithEvents PictureBoxMeterTail As PictureBox
+    Friend WithEvents PictureBox21 As PictureBox
+    Friend WithEvents GroupBoxMeterTail As GroupBox
+    Friend WithEvents CableSelectionControlMeterTail As CableSelectionControl
+    Friend WithEvents CheckBoxUseBondingConductor As CheckBox
+End Class

@@ -1,0 +1,192 @@
+Imports DevExpress.XtraGrid.Views.Grid
+Imports DevExpress.XtraReports.UI
+Imports DevExpress.XtraEditors
+Imports ElectricalOM.electrical_functions
+Imports ElectricalOMCommon.Electrical2OMeditionFunctions.common_functions
+
+Partial Public Module load_data
+    ''' <summary>
+    ''' Fills the method 23 entries of the cable-method table in place. Each entry is a Hashtable of
+    ''' fields keyed by name. The ByRef is not needed to add entries, because changes to the table
+    ''' reach the caller either way.
+    ''' </summary>
+    Private Sub addMethods23(ByRef methods As Hashtable)
+        ' When the flag is False, the table is left unchanged. Entries that exist beforehand do
+        ' not get these fields.
+        If ElectricalOMCommon.Electrical2OMeditionFunctions.ElectricalCalc = True Then
+            ' S23_1 to S23_4, S23_9 and S23_10 are not created here, so each must already hold a
+            ' Hashtable. A missing key returns Nothing, and the late-bound add then throws. Each
+            ' of these entries must also lack these field names, or Hashtable.Add throws on the
+            ' duplicate key.
+            methods("S23_1").add("method", 23)
+            methods("S23_1").add("submethod", 1)
+            methods("S23_1").add("info_code", "23_1")
+            ' Odd submethods are single-phase (phase 1) and even submethods three-phase (phase 3),
+            ' in pairs such as 1/2, 9/10 and 17/18.
+            methods("S23_1").add("phase", 1)
+            methods("S23_1").add("cable_code", "XLPE90/M/Cu")
+            ' "1phase_sm" holds the single-phase submethod of the pair as a String, while
+            ' "submethod" is an Integer. For example, S23_10 has submethod 10 and "1phase_sm" =
+            ' "9". A boxed Integer 9 does not equal the String "9", so comparisons must convert
+            ' one side first.
+            methods("S23_1").add("1phase_sm", "1")
+            methods("S23_1").add("reference", "Υπογ")
+            methods("S23_1").add("reference17", "D")
+            methods("S23_1").add("category", 4)
+            methods("S23_2").add("method", 23)
+            methods("S23_2").add("submethod", 2)
+            methods("S23_2").add("info_code", "23_1")
+            methods("S23_2").add("phase", 3)
+            methods("S23_2").add("cable_code", "XLPE90/M/Cu")
+            methods("S23_2").add("1phase_sm", "1")
+            methods("S23_2").add("reference", "Υπογ")
+            methods("S23_2").add("reference17", "D")
+            methods("S23_2").add("category", 4)
+            methods("S23_3").add("method", 23)
+            methods("S23_3").add("submethod", 1)
+            methods("S23_3").add("info_code", "23_3")
+            methods("S23_3").add("phase", 1)
+            methods("S23_3").add("cable_code", "XLPE90/M/Cu")
+            methods("S23_3").add("1phase_sm", "1")
+            methods("S23_3").add("reference", "Υπογ")
+            methods("S23_3").add("reference17", "D")
+            methods("S23_3").add("category", 4)
+            methods("S23_4").add("method", 23)
+            methods("S23_4").add("submethod", 2)
+            methods("S23_4").add("info_code", "23_4")
+            methods("S23_4").add("phase", 3)
+            methods("S23_4").add("cable_code", "XLPE90/M/Cu")
+            methods("S23_4").add("1phase_sm", "1")
+            methods("S23_4").add("reference", "Υπογ")
+            methods("S23_4").add("reference17", "D")
+            methods("S23_4").add("category", 4)
+            methods("S23_9").add("method", 23)
+            methods("S23_9").add("submethod", 9)
+            methods("S23_9").add("info_code", "23_1")
+            methods("S23_9").add("phase", 1)
+            methods("S23_9").add("cable_code", "SWAPVC70/M/Cu")
+            methods("S23_9").add("1phase_sm", "9")
+            methods("S23_9").add("reference", "Υπογ")
+            methods("S23_9").add("reference17", "D")
+            methods("S23_9").add("category", 4)
+            methods("S23_10").add("method", 23)
+            methods("S23_10").add("submethod", 10)
+            methods("S23_10").add("info_code", "23_1")
+            methods("S23_10").add("phase", 3)
+            methods("S23_10").add("cable_code", "SWAPVC70/M/Cu")
+            methods("S23_10").add("1phase_sm", "9")
+            methods("S23_10").add("reference", "Υπογ")
+            methods("S23_10").add("reference17", "D")
+            methods("S23_10").add("category", 4)
+            ' From here on the entries are created with Add, which throws if the key already
+            ' exists. Running this method twice on the same table therefore fails at S23_11.
+            methods.Add("S23_11", New Hashtable())
+            methods("S23_11").add("method", 23)
+            ' The number in the key is not the submethod. S23_11 repeats S23_1's method,
+            ' submethod, info_code and phase and differs only in cable_code (Al instead of Cu).
+            ' Finding an entry needs cable_code as well as submethod and phase.
+            methods("S23_11").add("submethod", 1)
+            methods("S23_11").add("info_code", "23_1")
+            methods("S23_11").add("phase", 1)
+            methods("S23_11").add("cable_code", "XLPE90/M/Al")
+            methods("S23_11").add("1phase_sm", "1")
+            methods("S23_11").add("reference", "Υπογ")
+            methods("S23_11").add("reference17", "D")
+            methods("S23_11").add("category", 4)
+            methods.Add("S23_12", New Hashtable())
+            methods("S23_12").add("method", 23)
+            methods("S23_12").add("submethod", 2)
+            methods("S23_12").add("info_code", "23_1")
+            methods("S23_12").add("phase", 3)
+            methods("S23_12").add("cable_code", "XLPE90/M/Al")
+            methods("S23_12").add("1phase_sm", "1")
+            methods("S23_12").add("reference", "Υπογ")
+            methods("S23_12").add("reference17", "D")
+            methods("S23_12").add("category", 4)
+            methods.Add("S23_13", New Hashtable())
+            methods("S23_13").add("method", 23)
+            methods("S23_13").add("submethod", 9)
+            methods("S23_13").add("info_code", "23_1")
+            methods("S23_13").add("phase", 1)
+            methods("S23_13").add("cable_code", "SWAPVC70/M/Al")
+            methods("S23_13").add("1phase_sm", "9")
+            methods("S23_13").add("reference", "Υπογ")
+            methods("S23_13").add("reference17", "D")
+            methods("S23_13").add("category", 4)
+            methods.Add("S23_14", New Hashtable())
+            methods("S23_14").add("method", 23)
+            methods("S23_14").add("submethod", 10)
+            methods("S23_14").add("info_code", "23_1")
+            methods("S23_14").add("phase", 3)
+            methods("S23_14").add("cable_code", "SWAPVC70/M/Al")
+            methods("S23_14").add("1phase_sm", "9")
+            methods("S23_14").add("reference", "Υπογ")
+            methods("S23_14").add("reference17", "D")
+            methods("S23_14").add("category", 4)
+            methods.Add("S23_15", New Hashtable())
+            methods("S23_15").add("method", 23)
+            methods("S23_15").add("submethod", 1)
+            ' info_code is not tied to the key or to method 23. This pair uses "21_2", and S23_2
+            ' reuses "23_1".
+            methods("S23_15").add("info_code", "21_2")
+            methods("S23_15").add("phase", 1)
+            methods("S23_15").add("cable_code", "XLPE90NA/M/Cu")
+            methods("S23_15").add("1phase_sm", "1")
+            methods("S23_15").add("reference", "Υπογ")
+            methods("S23_15").add("reference17", "D")
+            methods("S23_15").add("category", 4)
+            methods.Add("S23_16", New Hashtable())
+            methods("S23_16").add("method", 23)
+            methods("S23_16").add("submethod", 2)
+            methods("S23_16").add("info_code", "21_2")
+            methods("S23_16").add("phase", 3)
+            methods("S23_16").add("cable_code", "XLPE90NA/M/Cu")
+            methods("S23_16").add("1phase_sm", "1")
+            methods("S23_16").add("reference", "Υπογ")
+            methods("S23_16").add("reference17", "D")
+            methods("S23_16").add("category", 4)
+            methods.Add("S23_17", New Hashtable())
+            methods("S23_17").add("method", 23)
+            methods("S23_17").add("submethod", 17)
+            methods("S23_17").add("info_code", "21_2")
+            methods("S23_17").add("phase", 1)
+            methods("S23_17").add("cable_code", "PVC70/M/Cu")
+            ' This pair's "1phase_sm" is "17", not "1" or "9", so the pair maps to its own
+            ' single-phase submethod.
+            methods("S23_17").add("1phase_sm", "17")
+            methods("S23_17").add("reference", "Υπογ")
+            methods("S23_17").add("reference17", "D")
+            methods("S23_17").add("category", 4)
+            methods.Add("S23_18", New Hashtable())
+            methods("S23_18").add("method", 23)
+            methods("S23_18").add("submethod", 18)
+            methods("S23_18").add("info_code", "21_2")
+            methods("S23_18").add("phase", 3)
+            methods("S23_18").add("cable_code", "PVC70/M/Cu")
+            methods("S23_18").add("1phase_sm", "17")
+            methods("S23_18").add("reference", "Υπογ")
+            methods("S23_18").add("reference17", "D")
+            methods("S23_18").add("category", 4)
+            methods.Add("S23_19", New Hashtable())
+            methods("S23_19").add("method", 23)
+            methods("S23_19").add("submethod", 9)
+            methods("S23_19").add("info_code", "23_3")
+            methods("S23_19").add("phase", 1)
+            methods("S23_19").add("cable_code", "SWAPVC70/M/Cu")
+            methods("S23_19").add("1phase_sm", "9")
+            methods("S23_19").add("reference", "Υπογ")
+            methods("S23_19").add("reference17", "D")
+            methods("S23_19").add("category", 4)
+            methods.Add("S23_20", New Hashtable())
+            methods("S23_20").add("method", 23)
+            methods("S23_20").add("submethod", 10)
+            methods("S23_20").add("info_code", "23_4")
+            methods("S23_20").add("phase", 3)
+            methods("S23_20").add("cable_code", "SWAPVC70/M/Cu")
+            methods("S23_20").add("1phase_sm", "9")
+            methods("S23_20").add("reference", "Υπογ")
+            methods("S23_20").add("reference17", "D")
+            methods("S23_20").add("category", 4)
+        End If
+    End Sub
+End Module

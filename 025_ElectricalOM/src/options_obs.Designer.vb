@@ -1,0 +1,57 @@
+Partial Class options_obs
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents TabPage2 As TabPage
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label11 As Label
+    Friend WithEvents TextBox6 As TextBox
+    Public WithEvents TextBox7 As TextBox
+    Friend WithEvents DateTimePicker1 As DateTimePicker
+    Friend WithEvents FontDialog1 As FontDialog
+    Friend WithEvents TabPage3 As TabPage
+    Friend WithEvents CheckBox2 As CheckBox
+    Friend WithEvents Label14 As Label
+    Friend WithEvents TextBox9 As TextBox
+    Friend WithEvents Label13 As Label
+    Friend WithEvents TextBox5 As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents TextBox4 As TextBox
+    Friend WithEvents RadioButton3 As RadioButton
+    Friend WithEvents RadioButton2 As RadioButton
+    Friend WithEvents RadioButton1 As RadioButton
+    Friend WithEvents TextBox10 As TextBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents TextBox11 As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents TextBox12 As TextBox
+    Friend WithEvents Label18 As Label
+    Friend WithEvents TextBox15 As TextBox
+    Friend WithEvents Label21 As Label
+    Friend WithEvents Label22 As Label
+    Public WithEvents TextBox16 As TextBox
+    Friend WithEvents TextBox13 As TextBox
+    Friend WithEvents Label19 As Label
+    Friend WithEvents TextBox14 As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents ComboBox1 As ComboBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents ComboBox2 As ComboBox
+    Friend WithEvents Label16 As Label
+    Friend WithEvents TextBox27 As TextBox
+    Friend WithEvents Label32 As Label
+    Friend WithEvents Label33 As Label
+    Friend WithEvents TextBox28 As TextBox
+    Friend WithEvents TextBox25 As TextBox
+    Friend WithEvents Label30 As Label
+    Friend WithEvents Label31 As Label
+    Friend WithEvents TextBox26 As TextBox
+    Friend WithEvents Label35 As Label
+    Friend WithEvents TextBox30 As TextBox
+    Friend WithEvents TextBox31 As TextBox
+    Friend WithEvents Label36 As Label
+End Class

@@ -1,0 +1,51 @@
+Partial Class PlanDesign
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents VdFramedControl1 As vdControls.vdFramedControl
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPagePages As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageSymbolCommand As System.Windows.Forms.TabPage
+    Friend WithEvents SplitContainerSymbols As System.Windows.Forms.SplitContainer
+    Friend WithEvents TabPageProperties As System.Windows.Forms.TabPage
+    Public WithEvents LayersTree1 As LayersTree
+    Friend WithEvents SplitContainerElectricalTools As System.Windows.Forms.SplitContainer
+    Friend WithEvents ButtonDrawSymbol As System.Windows.Forms.Button
+    Friend WithEvents ButtonDrawWiring As System.Windows.Forms.Button
+    Friend WithEvents ButtonWiringSelection As System.Windows.Forms.Button
+    Friend WithEvents ButtonSymbolArray As System.Windows.Forms.Button
+    Friend WithEvents ButtonDrawWall As System.Windows.Forms.Button
+    Friend WithEvents ButtonDrawRectColumn As System.Windows.Forms.Button
+    Friend WithEvents ButtonDrawSpace As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxSpaceName As ElectricalOMCommon.TextBoxEx
+    Friend WithEvents ButtonUsedSymbolsLegend As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDownSpaceHeight As System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDownWallWidth As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TabPageGroups As System.Windows.Forms.TabPage
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents DataGridViewGroups As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButtonRefreshGroups As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonApplySelectedGroupMeasurements As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonZoomToGroup As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DataGridViewGroupSymbols As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStripSymbols As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButtonApplyPoints As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonZoomSymbol As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DataGridViewGroupWires As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButtonApplyLengths As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonZoomWire As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonSelectAllRowSymbols As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonSelectAllRowWires As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,2 @@
+Partial Class XrefUnitsForm
+End Class

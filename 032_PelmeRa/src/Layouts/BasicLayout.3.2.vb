@@ -1,0 +1,1128 @@
+Imports ElectricalCommon
+
+Imports Algorithm
+
+
+Imports ElectricalOMCommon
+
+Imports PelmeRa.Groups
+
+Imports PelmeRa.General
+
+Imports PelmeRa.Primitives
+
+Imports MiviTro.Geometry
+
+Imports PelmeRa.VDFTypes
+
+Imports Wintellect.PowerCollections
+
+Imports ElectricalCommon.vdVariant
+Imports PelmeRa.Models
+Imports MiviTro.Generics
+
+Namespace Layouts
+
+    <Serializable()>
+    Public MustInherit Class BasicLayout(Of SourceType As {New, Class, FeederOM})
+
+        Inherits BasicGroup(Of SourceType)
+
+        Implements LayoutOM
+
+#Region "OM Implementation"
+
+        Public Overridable Sub _clear_empty_modules()
+
+            Dim db As CircuitOM
+
+            Dim side_ As FeederSide
+
+            Dim index As Integer
+
+            Dim phs As ElectricalOMCommon.Elements.Phase
+
+            For i As Integer = 0 To Me.Atoms.Length - 1
+
+                db = Me._circuit_extended(i, False)
+
+                If Not db Is Nothing Then
+
+                    phs = db.Phase
+
+                    Select Case phs
+
+                        Case ElectricalOMCommon.Elements.Phase.PB1, ElectricalOMCommon.Elements.Phase.PB2, ElectricalOMCommon.Elements.Phase.PB3
+
+                            'do nothing
+
+                        Case Else
+
+                            ' Any phase other than PB1–PB3 skips the next two slots: i += 2 plus
+                            ' the Next step. Those slots are never cleared. Only empty slots reach
+                            ' the device removal below.
+                            i += 2
+
+                    End Select
+
+                Else
+
+                    index = Me._internal_index(i)
+
+                    side_ = Me._side(i)
+
+                    Me.Internal._remove_all_devices(index, side_)
+
+                End If
+
+            Next
+
+        End Sub
+
+#End Region
+
+#Region "method overrides"
+
+        Function BusBarFromPhase()
+
+            Dim bus_bar As CircuitOM
+
+            ' Only P3 gets the three-phase bus bar; every other phase gets the single-phase one.
+            If Me.Phase = ElectricalOMCommon.Elements.Phase.P3 Then
+
+                bus_bar = New _3PhBusBar("distribution_board_h15_")
+
+            Else
+
+                bus_bar = New _1PhBusBar("distribution_board_h15_")
+
+            End If
+
+            bus_bar.Phase = Me.Phase
+
+            Return bus_bar
+
+        End Function
+
+        Function DinRailFromPhase()
+
+            Dim din_rail As CircuitOM
+
+            If Me.Phase = ElectricalOMCommon.Elements.Phase.P3 Then
+
+                din_rail = New _3PhLeveledRail("distribution_board_h15_")
+
+            Else
+
+                din_rail = New _1PhLeveledRail("distribution_board_h15_")
+
+            End If
+
+            din_rail.Phase = Me.Phase
+
+            Return din_rail
+
+        End Function
+
+        Private Property pX1 As Double Implements LayoutOM.pX
+            Get
+                Return Me.pX
+            End Get
+            Set(value As Double)
+
+                ' Undo is recorded only on an actual change, so assigning the current value adds
+                ' no undo step.
+                If value <> Me.pX Then
+
+                    Me._check_undo()
+
+                    Me.pX = value
+
+                End If
+
+            End Set
+        End Property
+
+        Private Property pY1 As Double Implements LayoutOM.pY
+            Get
+                Return Me.pY
+            End Get
+            Set(value As Double)
+
+                If value <> Me.pY Then
+
+                    Me._check_undo()
+
+                    Me.pY = value
+
+                End If
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The first matching case wins, in the order written. A match on X zeroes y and a match on
+        ''' Y zeroes x, so the offset lies along one axis only. R pivots use the plain overload and
+        ''' D pivots pass True. Returns a zero point when nothing matches.
+        ''' </summary>
+        Function _off_pair(Of R As {New, Relative}, D As {New, Cumulative})(_t1 As Relative, _t2 As Relative) As gPoint
+
+            Dim t1 As New R()
+
+            Dim t2 As New D()
+
+            Dim _t1_pX As Double = _t1._pX(1)
+
+            Dim _t1_pY As Double = _t1._pY(1)
+
+            Dim _t2_pX As Double = _t2._pX(1)
+
+            Dim _t2_pY As Double = _t2._pY(1)
+
+            Dim _offset As gPoint
+
+            If _t1_pX <> 0 And _t1_pX = -t1._pX(1) Then
+
+                _offset = t1._pivot(Me.BoundingBox)
+
+                _offset = Me.Origin - _offset
+
+                _offset.y = 0
+
+                Return _offset
+
+            ElseIf _t1_pY <> 0 And _t1_pY = -t1._pY(1) Then
+
+                _offset = t1._pivot(Me.BoundingBox)
+
+                _offset = Me.Origin - _offset
+
+                _offset.x = 0
+
+                Return _offset
+
+            ElseIf _t1_pX <> 0 And _t1_pX = -t2._pX(1) Then
+
+                _offset = t2._pivot(Me.BoundingBox, True)
+
+                _offset = Me.Origin - _offset
+
+                _offset.y = 0
+
+                Return _offset
+
+            ElseIf _t1_pY <> 0 And _t1_pY = -t2._pY(1) Then
+
+                _offset = t2._pivot(Me.BoundingBox, True)
+
+                _offset = Me.Origin - _offset
+
+                _offset.x = 0
+
+                Return _offset
+
+            ElseIf _t2_pX <> 0 And _t2_pX = -t1._pX(1) Then
+
+                _offset = t1._pivot(Me.BoundingBox)
+
+                _offset = Me.Origin - _offset
+
+                _offset.y = 0
+
+                Return _offset
+
+            ElseIf _t2_pY <> 0 And _t2_pY = -t1._pY(1) Then
+
+                _offset = t1._pivot(Me.BoundingBox)
+
+                _offset = Me.Origin - _offset
+
+                _offset.x = 0
+
+                Return _offset
+
+            ElseIf _t2_pX <> 0 And _t2_pX = -t2._pX(1) Then
+
+                _offset = t2._pivot(Me.BoundingBox, True)
+
+                _offset = Me.Origin - _offset
+
+                _offset.y = 0
+
+                Return _offset
+
+            ElseIf _t2_pY <> 0 And _t2_pY = -t2._pY(1) Then
+
+                _offset = t2._pivot(Me.BoundingBox, True)
+
+                _offset = Me.Origin - _offset
+
+                _offset.x = 0
+
+                Return _offset
+
+            Else
+
+                Return New gPoint()
+
+            End If
+
+        End Function
+
+        Public Property _bypass_repositioning As Boolean
+
+        Protected Function _condition_for_regrow_if_undergoing_section_pasting(_root_container As RootContainer)
+
+            ' During a section paste this layout regrows unless NoRegrow is set, whatever the
+            ' other conditions.
+            Return _root_container._performing_extension_action AndAlso Not Me.NoRegrow
+
+        End Function
+
+        Protected Function _regrow_ok(ByRef _db As db, _root_container As RootContainer) As Boolean
+
+            _db = TryCast(Me.TreeNode, db)
+
+            ' And binds tighter than Or here, so this reads: pasting condition Or (not floating
+            ' And (regrow not blocked on this layout or its db, Or compacted with empty ways
+            ' visible) And source not part of a layout And not deserializing). Or and And do not
+            ' short-circuit, so Me.Source is read on every call and _db is set even when the
+            ' result is False.
+            Return Me._condition_for_regrow_if_undergoing_section_pasting(_root_container) Or Not Me.Floating And (Not Me.NoRegrow And Not (_db IsNot Nothing AndAlso _db.NoRegrow) Or Me.CompactedMode AndAlso Me._has_empty_ways_visible()) And Not Me.Source._part_of_layout And Not RootContainer._deserializing
+
+        End Function
+
+        Protected Function _fix_for_old_projects() As Boolean
+
+            Me._bypass_repositioning = True
+
+            Dim _result As Boolean = Me._put_devices_into_orientation()
+
+            Me._bypass_repositioning = False
+
+            Return _result
+
+        End Function
+
+        Protected Overridable Sub _do_the_preparations()
+
+            Me.Internal._preparations()
+
+        End Sub
+
+        Private eh As Boolean = False
+
+        Public Overrides Property Document As MiviTro.Professional.vdObjects.vdDocument
+            Get
+                Return MyBase.Document
+            End Get
+            Set(value As MiviTro.Professional.vdObjects.vdDocument)
+
+                ' Reentrancy guard. While a set is in progress, a nested assignment is dropped
+                ' entirely and the base Document is not touched. A Nothing value is ignored and
+                ' leaves the document as it was.
+                If Not Me.eh Then
+
+                    If value Is Nothing Then Return
+
+                    Me.eh = True
+
+                    Dim _b As Boolean = Me._parent IsNot Nothing AndAlso Me._parent._will_run_layout
+
+                    Dim _c As Boolean = Me._will_run_layout
+
+                    Dim _root_container As RootContainer = RootContainer.ProjectResources(value)._root_container
+
+                    ' Overlapping stays disabled for the whole setter and is re-enabled with the
+                    ' same id near the end.
+                    Dim _uid As Guid = _root_container.DisableOverlapping()
+
+                    Dim _dee As Boolean = RootContainer._deserializing Or _root_container._schematics_control._print_preview
+
+                    Dim _disable_layouts As Boolean = False
+
+                    Dim uid1, _new_layout_handler_after As Guid
+
+                    Dim uid2 As Guid
+
+                    ' Layout is suspended around the base assignment only when a layout is pending
+                    ' on this board or its parent. It is not suspended while deserializing or in
+                    ' print preview.
+                    If Not _dee AndAlso (_c OrElse _b) Then
+
+                        _disable_layouts = True
+
+                        uid1 = Me.DisableLayout
+
+                        _new_layout_handler_after = Me.DisableLayoutHandlerAfter
+
+                        uid2 = Me.DisableRaiseDrawConductorAbove
+
+                    End If
+
+                    Dim _db As db
+
+                    ' Evaluated before the base assignment, so the decision uses the state from
+                    ' before attaching. _db is also filled here for the NoRegrow update below.
+                    Dim _regrow_ok As Boolean = Me._regrow_ok(_db, _root_container)
+
+                    MyBase.Document = value
+
+                    If _disable_layouts Then
+
+                        Me.EnableLayout(uid1)
+
+                        Me.EnableLayoutHandlerAfter(_new_layout_handler_after)
+
+                        Me.EnableRaiseDrawConductorAbove(uid2)
+
+                    End If
+
+                    Dim _needs_corrections As Boolean = False
+
+                    If RootContainer._deserializing AndAlso _root_container._needs_corrections_for_device_orientations() Then
+
+                        _needs_corrections = Me._fix_for_old_projects
+
+                    End If
+
+                    ' Preparations are skipped when the old-project orientation corrections
+                    ' already ran.
+                    If Not _needs_corrections AndAlso Me.Internal.PendingPreparations Then
+
+                        Me._do_the_preparations()
+
+                    End If
+
+                    If Not _dee Then
+
+                        If _regrow_ok Then
+
+                            Me.Regrow()
+
+                            ' Marking both this layout and its db keeps a later attach from
+                            ' regrowing again.
+                            Me.NoRegrow = True
+
+                            If Not _db Is Nothing Then
+
+                                _db.NoRegrow = True
+
+                            End If
+
+                        Else
+
+                            If _c Then
+
+                                Me._RunLayout(True)
+
+                            Else
+
+                                Me._refresh()
+
+                            End If
+
+                        End If
+
+                    End If
+
+                    Me.NoRegrow = True
+
+                    Me.NoInitialLayout = True
+
+                    _root_container.EnableOverlapping(_uid)
+
+                    Me.EnableLayoutHandlerAfter(_new_layout_handler_after)
+
+                    Me.EnableRaiseDrawConductorAbove(uid2)
+
+                    Me.eh = False
+
+                End If
+
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The counters are ByRef and only incremented, so the caller must initialise them.
+        ''' _display_length counts every non-null supply that is not a SingleSourceOM, across all
+        ''' switchboard circuits. _display_index is the 1-based position of _switchboard, and the
+        ''' last match wins. If _switchboard is never found, _display_index is left unchanged.
+        ''' Example: supplies [layout, Nothing, single-source, layout] with _switchboard at the
+        ''' fourth gives length 2, index 2.
+        ''' </summary>
+        Protected Sub _switchboards_padding_information_internal(_dbs As IEnumerable(Of CircuitOM), _source As LayoutOM, _switchboard As SwitchBoardOM, ByRef _display_index As UInteger, _
+                                                                 ByRef _display_length As UInteger, _side As FeederSide)
+
+            Dim _switchboard_, _s1 As SwitchBoardOM
+
+            For Each _db In _dbs
+
+                _switchboard_ = TryCast(_db, SwitchBoardOM)
+
+                If Not _switchboard_ Is Nothing Then
+
+                    With _switchboard_.Supplies
+
+                        For i As Integer = 0 To .Length - 1
+
+                            Dim _l As LayoutOM = .Item(i)
+
+                            If Not _l Is Nothing AndAlso TryCast(_l, SingleSourceOM) Is Nothing Then
+
+                                _display_length += 1
+
+                                If _switchboard_.Switchboards.Item(i) Is _switchboard Then
+
+                                    _display_index = _display_length
+
+                                End If
+
+                            End If
+
+                        Next
+
+                    End With
+
+
+                End If
+
+            Next
+
+        End Sub
+
+        Public Overridable Sub _switchboards_padding_information(_source As LayoutOM, _switchboard As SwitchBoardOM, ByRef _display_index As UInteger, ByRef _display_length As UInteger, Optional _side As FeederSide = FeederSide.One)
+
+            Dim _dbs As List(Of Algo.Triplet)
+
+            Me._switchboards_padding_information_internal(Me._obtain_managed_dbs(_dbs, _side, True), _source, _switchboard, _display_index, _display_length, _side)
+
+        End Sub
+
+        ''' <summary>
+        ''' A negative pX + pY picks the element whose terminal point has the greatest x. Otherwise
+        ''' it picks the greatest y. Ties keep the earlier element. An empty list returns Nothing.
+        ''' </summary>
+        Function Pivot(_list, t) As gPoint
+
+            Dim _x = t._pX(1), _y = t._pY(1)
+
+            Dim _max As Func(Of gPoint, gPoint, Integer)
+
+            If _x + _y < 0 Then
+
+                _max = Function(x As gPoint, y As gPoint) If(x.x > y.x, 1, If(x.x < y.x, -1, 0))
+
+            Else
+
+                _max = Function(x As gPoint, y As gPoint) If(x.y > y.y, 1, If(x.y < y.y, -1, 0))
+
+            End If
+            Dim _value As gPoint = Nothing
+
+            For Each _elm In _list
+
+                Dim _p As gPoint = (t._term(_elm.BoundingBox))
+
+                If _value Is Nothing Then _value = _p Else If _max(_p, _value) = 1 Then _value = _p
+
+            Next
+
+            Return _value
+
+        End Function
+
+        Public Sub ExtensionsHandler()
+
+            If Not Me.Copying And Not Me._parent Is Nothing Then
+
+                Dim _db = Me._source.TreeNode
+
+                ' Conversion happens only while an extension action is in progress. Copying, or
+                ' having no parent, skips it.
+                If _db.isSplitDb And Me._acting_extension Then
+
+                    Me.MakeSplitDB()
+
+                ElseIf Not _db.isSplitDb And Me._acting_extension Then
+
+                    Me.MakeRegularDB()
+
+                End If
+
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' PB phases take 1 module, M phases 2, and P3 3. Any other phase returns Nothing.
+        ''' </summary>
+        Shared Function _number_of_modules(kc As CircuitOM)
+
+            Dim modules As Object
+
+            Select Case kc.Phase
+
+                Case ElectricalOMCommon.Elements.Phase.PB1
+
+                    modules = 1
+
+                Case ElectricalOMCommon.Elements.Phase.PB2
+
+                    modules = 1
+
+                Case ElectricalOMCommon.Elements.Phase.PB3
+
+                    modules = 1
+
+                Case ElectricalOMCommon.Elements.Phase.M1
+
+                    modules = 2
+
+                Case ElectricalOMCommon.Elements.Phase.M2
+
+                    modules = 2
+
+                Case ElectricalOMCommon.Elements.Phase.M3
+
+                    modules = 2
+
+                Case ElectricalOMCommon.Elements.Phase.P3
+
+                    modules = 3
+
+
+            End Select
+
+            Return modules
+
+        End Function
+
+        ''' <summary>
+        ''' Keys and points are cloned so the copy shares no gPoint with this layout. Nothing values
+        ''' stay Nothing.
+        ''' </summary>
+        Overridable Function _copy_conductor_padding_dictionary() As Wintellect.PowerCollections.DictionaryImplementation(Of PaddingKey, gPoint)
+
+            Dim _padding_dictionary As New Wintellect.PowerCollections.DictionaryImplementation(Of PaddingKey, gPoint)
+
+            Dim _pad As gPoint
+
+            Dim _key As PaddingKey
+
+            Dim _cpad As PaddingKey
+
+            For Each _item In Me._conductor_padding
+
+                _pad = _item.Value
+
+                _cpad = _item.Key._clone()
+
+                If Not _pad Is Nothing Then
+
+                    _padding_dictionary(_cpad) = _pad.Clone
+
+                Else
+
+                    _padding_dictionary(_cpad) = Nothing
+
+                End If
+
+            Next
+
+            Return _padding_dictionary
+
+        End Function
+
+        Overridable Function _copy_conductor_padding_restricted() As gPoint
+
+            Dim _padding As gPoint
+
+            Dim _pad As gPoint
+
+            ' A pending copy takes precedence. Otherwise the first key whose supply is this Group
+            ' is used, and a Nothing pad there becomes a zero point. No such key returns Nothing.
+            If Me._pad_for_copy Is Nothing Then
+
+                For Each _key In Me._conductor_padding.Keys
+
+                    If _key._supply Is Me.Group Then
+
+                        _pad = Me._conductor_padding(_key)
+
+                        If Not _pad Is Nothing Then
+
+                            _padding = _pad
+
+                        Else
+
+                            _padding = New gPoint()
+
+                        End If
+
+                        Exit For
+
+                    End If
+
+                Next
+
+            Else
+
+                _padding = New gPoint(Me._pad_for_copy)
+
+            End If
+
+            Return _padding
+
+        End Function
+
+        Protected Sub _reset_downstream_conductor_paddings()
+
+            Dim _layout As LayoutOM
+
+            For i As Integer = 0 To Me.Atoms.Length - 1
+
+                _layout = TryCast(Me._circuit(i), LayoutOM)
+
+                If Not _layout Is Nothing Then _layout._reset_conductor_padding()
+
+            Next
+
+        End Sub
+
+        ''' <summary>
+        ''' Keeps the largest absolute component and points it along the parent orientation: Left
+        ''' +x, Right -x, Top -y, Bottom +y. Example: (3, -5) under Top gives (0, -5); under Left it
+        ''' gives (5, 0). Orientation types are matched exactly, and any other type returns Nothing.
+        ''' </summary>
+        Protected Overridable Function _corrected_conductor_padding_orientations(_new_padding As gPoint, _parent_orientation As Relative) As gPoint
+
+            With _parent_orientation
+
+                Dim _d As Double = Math.Max(Math.Abs(_new_padding.x), Math.Abs(_new_padding.y))
+
+                Dim _XX As gPoint
+
+                Select Case .GetType
+
+                    Case GetType(Algo.Left)
+
+                        _XX = New gPoint(_d, 0, 0)
+
+                    Case GetType(Algo.Right)
+
+                        _XX = New gPoint(-_d, 0, 0)
+
+                    Case GetType(Algo.Top)
+
+                        _XX = New gPoint(0, -_d, 0)
+
+                    Case GetType(Algo.Bottom)
+
+                        _XX = New gPoint(0, _d, 0)
+
+
+                End Select
+
+                Return _XX
+
+            End With
+
+        End Function
+
+        Overridable Sub _reset_conductor_padding()
+
+            If Not Me.Group Is Nothing Then
+
+                Dim _key As PaddingKey = Me._retrieve_key(Group)
+
+                ' The pending copy is applied once. The dictionary is replaced by a single entry
+                ' for the current group, and the pending value is then cleared.
+                If Not Me._pad_for_copy Is Nothing And Not _key Is Nothing Then
+
+                    Me._check_undo()
+
+                    Me._conductor_padding.Clear()
+
+                    Me._conductor_padding(_key) = New gPoint(Me._pad_for_copy)
+
+                    Me._pad_for_copy = Nothing
+
+                End If
+
+                ' Downstream layouts are reset whenever a group exists, even when nothing was
+                ' pending here.
+                Me._reset_downstream_conductor_paddings()
+
+            End If
+
+        End Sub
+
+        Overridable Sub _reset_conductor_padding_with_reorientation_internal(_supply As LayoutOM, _index As UInteger)
+
+            If Not _supply Is Nothing Then
+
+                Dim _key As PaddingKey = _retrieve_key(_supply, _index)
+
+                If Not _key Is Nothing Then
+
+                    Me._check_undo()
+
+                    Dim _t As Relative = _supply(_supply._side(_index))
+
+                    Dim _p As gPoint = Me._corrected_conductor_padding_orientations(New gPoint(Me._conductor_padding(_key)), _t)
+
+                    ' The stored gPoint is changed in place, so every holder of that instance sees
+                    ' the new values.
+                    With Me._conductor_padding(_key)
+
+                        .x = _p.x
+
+                        .y = _p.y
+
+                    End With
+
+                End If
+
+            End If
+
+        End Sub
+
+        Overridable Sub _reset_conductor_padding_with_reorientation_alt()
+
+            Dim _key As PaddingKey = Me._retrieve_key_from_parent()
+
+            If Not _key Is Nothing Then
+
+                Me._check_undo()
+
+                Dim _p1 As LayoutOM = _key._supply
+
+                Dim _i As UInteger = _key._index
+
+                Dim _t As Relative = _p1(_p1._side(_i))
+
+                Dim _pd As gPoint
+
+                ' A missing key ends the call, and a Nothing padding stays Nothing. Undo has
+                ' already been recorded either way.
+                If Me._conductor_padding.ContainsKey(_key) Then
+
+                    _pd = Me._conductor_padding(_key)
+
+                    If Not _pd Is Nothing Then
+
+                        Dim _p As gPoint = Me._corrected_conductor_padding_orientations(New gPoint(_pd), _t)
+
+                        _pd.x = _p.x
+
+                        _pd.y = _p.y
+
+                    End If
+
+                Else
+
+                    Return
+
+                End If
+
+            End If
+
+        End Sub
+
+        Overridable Sub _reset_conductor_padding_with_reorientation()
+
+            Dim _group As LayoutOM = Me.Group
+
+            If Not _group Is Nothing Then
+
+                Dim _key As PaddingKey = Me._retrieve_key(_group)
+
+                Dim _t As Relative = _group(_group._side(_group._index_of(Me)))
+
+                If Not Me._pad_for_copy Is Nothing And Not _key Is Nothing Then
+
+                    Me._check_undo()
+
+                    Me._conductor_padding.Clear()
+
+                    Me._conductor_padding(_key) = Me._corrected_conductor_padding_orientations(New gPoint(Me._pad_for_copy), _t)
+
+                    Me._pad_for_copy = Nothing
+
+                End If
+
+                Me._reset_downstream_conductor_paddings()
+
+            End If
+
+        End Sub
+
+        Overridable Sub _copy_from_conductor_paddings_restricted(_circuit As LayoutOM)
+
+            Me._pad_for_copy = _circuit._copy_conductor_padding_restricted()
+
+        End Sub
+
+        Overridable Sub _copy_from_conductor_paddings(_circuit As LayoutOM, _old_ecs As Matrix, _new_ecs As Matrix)
+
+            Me._check_undo()
+
+            Me._conductor_padding = _circuit._copy_conductor_padding_dictionary()
+
+        End Sub
+
+#End Region
+
+#Region "method overrides"
+
+#Region "addup"
+
+        Protected Sub MakeSplitDB()
+
+            Me._check_undo()
+
+            Dim idx = Me._parent.List.IndexOf(Me)
+
+            Dim db As CircuitOM
+
+            Dim _root_container As RootContainer = Me._obtain_root_container()
+
+            Dim _parent As LayoutOM = Me._parent
+
+            ' Restore only applies when the root container tracks this layout. It runs before
+            ' removal so the layout leaves its parent in restored state.
+            If _root_container._contains_key(Me) Then
+
+                _parent.Restore(Me)
+
+            End If
+
+            _parent.Remove(idx, False, False)
+
+            _root_container._remove_group_all(Me)
+
+            ' The bar takes the index this layout vacated, so the board keeps its slot.
+            db = Me._parent.Extend("bar", idx, TreeNode)
+
+            db.TreeNode = TreeNode
+
+            db._conductor_label(CType(Me.TreeNode, ElectricalOMCommon.element).CableLabelForSchematic)
+
+            db._general_label(CType(Me.TreeNode, ElectricalOMCommon.element).getDescriptionForSchematic())
+
+            BasicLayout(Of SourceType).MoveElements(Me, db)
+
+        End Sub
+
+        Protected Sub MakeRegularDB()
+
+            Me._check_undo()
+
+            Dim idx = Me._parent.List.IndexOf(Me)
+
+            Dim _parent = Me._parent
+
+            _parent.Remove(idx, False, False)
+
+            Me._obtain_root_container()._remove_group_all(Me)
+
+            Dim din_rail As CircuitOM
+
+            ' PB1–PB3 boards get the single-phase rail and every other phase the three-phase one.
+            ' This differs from DinRailFromPhase, which tests only for P3.
+            If Me.Phase = ElectricalOMCommon.Elements.Phase.PB1 Or Me.Phase = ElectricalOMCommon.Elements.Phase.PB2 Or Me.Phase = ElectricalOMCommon.Elements.Phase.PB3 Then
+
+                din_rail = New _1PhDinRail("distribution_board_h15_", Algo._bottom)
+
+            Else
+
+                din_rail = New _3PhDinRail("distribution_board_h15_", Algo._bottom)
+
+            End If
+
+            din_rail.Phase = Me.Phase
+
+            din_rail.TreeNode = Me.TreeNode
+
+            ' The tree node points to the new rail before it is inserted into the parent.
+            Me.TreeNode.ExtendedTag = din_rail
+
+            _parent.Add(din_rail, idx)
+
+            din_rail._conductor_label(CType(Me.TreeNode, ElectricalOMCommon.element).CableLabelForSchematic)
+
+            din_rail._general_label(CType(Me.TreeNode, ElectricalOMCommon.element).getDescriptionForSchematic())
+
+            BasicLayout(Of SourceType).MoveElements(Me, din_rail)
+
+        End Sub
+
+#End Region
+
+        Shared Sub MoveElements(from_circuit As LayoutOM, to_circuit As LayoutOM)
+
+            Dim _list As BasicContainer(Of CircuitOM) = from_circuit.List
+
+            ' The target is sized to the source first, so each element can keep its original
+            ' index.
+            to_circuit.Resize(from_circuit.List.Length)
+
+            to_circuit.Internal._copy_devices(from_circuit.Internal)
+
+            Dim db As CircuitOM
+
+            Dim flag, flag1 As Boolean
+
+            ' Device installation is held off for the whole move and released once at the end.
+            Dim uid As Guid = to_circuit.DisableInstallDevices
+
+            For i As Integer = 0 To _list.Length - 1
+
+                db = _list.ActualStore(i)
+
+                If Not db Is Nothing Then
+
+                    flag = _list(i)
+
+                    flag1 = CType(from_circuit, CircuitOM)._obtain_root_container()._contains_key(db)
+
+                    ' Removed from the source before it is added to the target, so a circuit never
+                    ' has two parents.
+                    from_circuit._RemoveNoLayout(db, False)
+
+                    ' Flagged slots are added without layout. The root container's tracking
+                    ' decides between paging and collapsing. Unflagged slots go through the normal
+                    ' Add.
+                    If flag Then
+
+                        If flag1 Then
+
+                            to_circuit._AddNoLayout(db, i)
+
+                            to_circuit.PageInternal(i)
+
+                        Else
+
+                            to_circuit._AddNoLayout(db, i)
+
+                            to_circuit.Collapse(i)
+
+                        End If
+
+                    Else
+
+                        to_circuit.Add(db, i)
+
+                    End If
+
+                End If
+
+            Next
+
+            to_circuit.EnableInstallDevices(uid)
+
+        End Sub
+
+        Public Overridable Sub RemovePlaceHolders()
+
+            ' NoRegrow stays True only if it already was and no placeholder was removed. Removing
+            ' any placeholder allows the next regrow.
+            Me.NoRegrow = Me.NoRegrow And Not Me.Internal._remove_placeholders()
+
+        End Sub
+
+        Protected Sub _clean_up()
+
+            Me._after_modification(True)
+
+            Me.RaiseDrawConductorAbove(False)
+
+        End Sub
+
+        Protected Function _condition_for_layout_final_circuit(circuit As CircuitOM) As Boolean
+
+            ' Nothing is laid out in compacted mode. Hidden circuits are laid out only when forced
+            ' into display.
+            Return Not Me.CompactedMode AndAlso (Not circuit._hidden_for_normal_mode OrElse circuit._forced_display)
+
+        End Function
+
+        Protected Overridable Sub _f(circuit As CircuitOM)
+
+            If Me._condition_for_layout_final_circuit(circuit) Then
+
+                Me.LayoutFinalCircuit(circuit, True)
+
+            End If
+
+        End Sub
+
+        Protected Overridable Sub _f(circuit As CircuitOM, index As UInteger)
+
+            If Me._condition_for_layout_final_circuit(circuit) Then
+
+                Me.LayoutFinalCircuit(circuit, index, True)
+
+            End If
+
+        End Sub
+
+        Protected Overridable Sub _d(circuit As CircuitOM, Optional _do_clean_up As Boolean = True)
+
+            Me.Rearrangement = False
+
+            Me.LayoutDistributionCircuit(circuit)
+
+            If Me.Rearrangement Then
+
+                Me.Rearrangement = False
+
+                Dim uid As Guid = Me.ForceLayout
+
+                ' A pass that requests rearrangement is repeated once under forced layout. The
+                ' nested call passes False, so clean-up runs only once, at the outermost call.
+                Me._d(circuit, False)
+
+                Me.DisableForceLayout(uid)
+
+            End If
+
+            If _do_clean_up Then
+
+                Me._clean_up()
+
+            End If
+
+        End Sub
+
+        Protected Overridable Sub _d(circuit As CircuitOM, index As UInteger, Optional _do_clean_up As Boolean = True)
+
+            Me.Rearrangement = False
+
+            Me.LayoutDistributionCircuit(circuit, index)
+
+            If Me.Rearrangement Then
+
+                Me.Rearrangement = False
+
+                Dim uid As Guid = Me.ForceLayout
+
+                Me._d(circuit, index, False)
+
+                Me.DisableForceLayout(uid)
+
+            End If
+
+            If _do_clean_up Then
+
+                Me._clean_up()
+
+            End If
+
+        End Sub
+
+#End Region
+
+    End Class
+
+End Namespace

@@ -1,0 +1,676 @@
+Namespace Layouts
+    <Serializable()> _
+    Public Class SingleSource
+        Inherits PowerSource(Of VDFTypes.PowerSource, Groups.Container(Of Primitives.CircuitOM))
+
+        Implements Primitives.SingleSourceOM
+
+
+        Public Property _switch_board As Primitives.SwitchBoardOM
+
+        ''' <summary>
+        ''' Length of the side-B conductor extension, which is also the offset of the external
+        ''' connection.
+        ''' </summary>
+        Private _minimum_extension_supply_side_b As Double = 0.0001
+        Private _bridge_extent_side_b As Double = 0.0001
+
+        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
+            MyBase.GetObjectData(info, context)
+            info.AddValue("_switch_board", Me._switch_board)
+        End Sub
+
+        Public Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            ' The key must match the one written in GetObjectData. The stored value is read back
+            ' as Object and converted implicitly to SwitchBoardOM on assignment.
+            Me._switch_board = info.GetValue("_switch_board", GetType(Object))
+        End Sub
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal kind As String)
+            MyBase.New(kind)
+        End Sub
+        Public Sub New(ByVal kind As String, ByVal _T1 As Algo.Relative)
+            MyBase.New(kind, _T1)
+        End Sub
+        Public Sub New(ByVal cp As SingleSource)
+            MyBase.New(cp)
+        End Sub
+        Public Sub New(ByVal cp As SingleSource, ByVal _initialization_method As Elements.InitializationMethod)
+            MyBase.New(cp, _initialization_method)
+            ' Only undo copies keep the switchboard link and receiving_layout. Every other
+            ' initialization method leaves them as Nothing and False.
+            If _initialization_method = Elements.InitializationMethod.ForUndo Then
+                Me._switch_board = cp._switch_board
+                Me._receiving_layout = cp._receiving_layout
+            End If
+        End Sub
+        Public Overloads Overrides Sub _notify_vdgroups()
+            If Me._switch_board IsNot Nothing Then
+                Me._update_shape_to_vdgroup()
+            Else
+                Me._update_shape_to_vdgroup_internal(Me)
+            End If
+        End Sub
+        Public Overloads Overrides Sub _update_shape_to_vdgroup(ByVal _circuit As Primitives.CircuitOM)
+            ' This reads __switch_board, a separate member from _switch_board, which is tested in
+            ' _notify_vdgroups.
+            If Me.__switch_board IsNot Nothing Then
+                Me.__switch_board._update_shape_to_vdgroup(_circuit)
+            End If
+            Me._update_shape_to_vdgroup_internal(_circuit)
+        End Sub
+        Public Overrides Sub _mirror(ByVal _cp As Primitives.ComparableBaseOM)
+            MyBase._mirror(_cp)
+            Dim _copy_command As SingleSource = _cp
+            Me.__switch_board = _copy_command.__switch_board
+            Me._receiving_layout = _copy_command._receiving_layout
+        End Sub
+        Public Overrides Sub _presentation_mode_mirror_post_op(ByVal _original As Primitives.CircuitOM)
+            MyBase._presentation_mode_mirror_post_op(_original)
+            ' After a presentation mirror, the link is replaced by the repaired circuit.
+            Me.__switch_board = Me._repaired_circuit(Me.__switch_board)
+        End Sub
+
+        Dim _receiving_layout As Boolean
+        Public Property receiving_layout() As Boolean Implements Primitives.SingleSourceOM.receiving_layout
+            Get
+                Return Me._receiving_layout
+            End Get
+            Set(ByVal value As Boolean)
+                Me._receiving_layout = value
+            End Set
+        End Property
+
+        Public Property switch_board() As Object Implements Primitives.SingleSourceOM.switch_board
+            Get
+                ' With a link, the getter returns the active switchboard rather than the stored
+                ' one. Without a link, it returns the first atom.
+                If Me._switch_board IsNot Nothing Then
+                    Return Me._switch_board.ActiveSwitchboard
+                Else
+                    Return Me.Atoms(0)
+                End If
+            End Get
+            Set(ByVal value As Object)
+                ' Undo is recorded before the link is replaced, so undo sees the previous
+                ' switchboard.
+                Me._check_undo()
+                Me._switch_board = value
+            End Set
+        End Property
+        Default Public Overrides Property Origin(Optional ByVal _cond As Boolean = False) As MiviTro.Geometry.gPoint
+            Get
+                ' The _cond argument is ignored, and the base is always read with False.
+                Return MyBase.Origin(False)
+            End Get
+            Set(ByVal value As MiviTro.Geometry.gPoint)
+                ' While _running_layout is True, every assigned origin is dropped. Layout and
+                ' Displacement set the flag around their own moves.
+                If Not _running_layout Then
+                    ' A value equal to the current origin under PointsEqual with precision 6 is
+                    ' ignored, so no zero-length displacement is pushed to the boxes.
+                    If Not RootContainer.PointsEqual(value, Me(False), 6) Then
+                        ' The delta is taken before Source.Origin changes, because Me(False) reads
+                        ' the current origin. Example: current (7,5), new (10,5) gives a delta of
+                        ' (3,0), which BoxDisplacement then applies.
+                        Dim deltaV As MiviTro.Geometry.gPoint = value - Me(False)
+                        Me.Source.Origin = value
+                        Me.BoxDisplacement(deltaV)
+                    End If
+                End If
+            End Set
+        End Property
+
+        Public Overrides WriteOnly Property Displacement(Optional ByVal _cond As Boolean = False) As Object
+            Set(ByVal value)
+                ' The first atom is moved if there is one, otherwise __switch_board. With neither
+                ' present, the displacement is lost.
+                Dim first As Primitives.CircuitOM = Me.Atoms(0)
+                If first Is Nothing Then
+                    first = Me.__switch_board
+                End If
+                If first IsNot Nothing Then
+                    ' The flag is held only around the move of the first circuit. If that circuit
+                    ' throws, it stays True and later Origin assignments are ignored.
+                    Me._running_layout = True
+                    first.Origin += CType(value, MiviTro.Geometry.gPoint)
+                    first.Displacement = value
+                    Me._running_layout = False
+                End If
+            End Set
+        End Property
+        Public Overrides Sub Reorientate(ByVal modification_kind As LayoutModificationKind, Optional ByVal _upstream As Boolean = True, Optional ByVal _layout As Boolean = True, Optional ByVal _reapply_receiver As Boolean = True)
+
+            ' A linked element delegates reorientation to the active switchboard, and the base
+            ' reorientation does not run for it.
+            Dim sboard As Primitives.SwitchBoardOM = Me._switch_board
+            If sboard IsNot Nothing Then
+                sboard.ActiveSwitchboard.Reorientate(modification_kind, _upstream, _layout, _reapply_receiver)
+            Else
+                MyBase.Reorientate(modification_kind, _upstream, _layout, _reapply_receiver)
+            End If
+        End Sub
+        Public Overrides Sub ReorientateFigures(ByVal M As MiviTro.Geometry.Matrix, ByVal reappply_receiver As Boolean)
+            ' The element is updated after its figures are transformed.
+            MyBase.ReorientateFigures(M, reappply_receiver)
+            Me.Update()
+        End Sub
+        Public Overrides Sub InstallDeviceAt(ByVal device As VDFTypes.ProtectiveDevice, ByVal _grip_selection() As Object)
+            ' A selection with at least four entries and a FeederSide in slot 3 uses slots 1 to 3.
+            ' Slot 0 is ignored, and the device side is forced to FeederSide.One. Other selections
+            ' pass through unchanged.
+            If _grip_selection.Length >= 4 AndAlso TypeOf _grip_selection(3) Is VDFTypes.FeederSide Then
+                MyBase.InstallDeviceAt(device, _grip_selection(1), _grip_selection(2), _grip_selection(3), VDFTypes.FeederSide.One)
+            Else
+                MyBase.InstallDeviceAt(device, _grip_selection)
+            End If
+        End Sub
+        Public Overrides Sub InstallExternalDeviceAt(ByVal device As VDFTypes.ProtectiveDevice, ByVal _grip_selection() As Object)
+            If _grip_selection.Length >= 4 AndAlso TypeOf _grip_selection(3) Is VDFTypes.FeederSide Then
+                ' The external variant passes 0 where the internal one passes FeederSide.One.
+                MyBase.InstallExternalDeviceAt(device, _grip_selection(1), _grip_selection(2), _grip_selection(3), 0)
+            Else
+                MyBase.InstallExternalDeviceAt(device, _grip_selection)
+            End If
+        End Sub
+        Public Overrides Sub RemoveDeviceAt(ByVal _grip_selection() As Object)
+            If _grip_selection.Length >= 4 AndAlso TypeOf _grip_selection(3) Is VDFTypes.FeederSide Then
+                MyBase.RemoveDeviceAt(_grip_selection(1), _grip_selection(2), _grip_selection(3), VDFTypes.FeederSide.One)
+            Else
+                MyBase.RemoveDeviceAt(_grip_selection)
+            End If
+        End Sub
+        Public Overrides Sub RemoveExternalDeviceAt(ByVal _grip_selection() As Object)
+            If _grip_selection.Length >= 4 AndAlso TypeOf _grip_selection(3) Is VDFTypes.FeederSide Then
+                MyBase.RemoveExternalDeviceAt(_grip_selection(1), _grip_selection(2), _grip_selection(3), 0)
+            Else
+                MyBase.RemoveExternalDeviceAt(_grip_selection)
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' The steps run in order. Connections are reset, then way 0's connection point is copied
+        ''' and the old extensions are removed. A 0.0001 extension is installed and the external
+        ''' connection is raised by that same length, for example (2,3) to (2,3.0001). Finally, a
+        ''' top-oriented bridge is installed at way 0.
+        ''' </summary>
+        Protected Sub _prepare_devices_side_b()
+            Me.Internal._reset_connections_suppress_event(0, VDFTypes.FeederSide.Two)
+            Dim _connection_point As MiviTro.Geometry.gPoint = New MiviTro.Geometry.gPoint(Me.Internal._devices_b._connections(0))
+            Me.Internal._remove_conductor_extensions(0, VDFTypes.FeederSide.Two)
+            Dim cext As VDFTypes.ConductorExtension = New VDFTypes.ConductorExtension(Me._minimum_extension_supply_side_b)
+            Me.Internal.install_conductor_extension(cext, 0, VDFTypes.FeederSide.Two)
+            Me.Internal._remove_bridge(0, VDFTypes.FeederSide.Two)
+            Me.Internal._external_device_connection(0, New MiviTro.Geometry.gPoint(_connection_point.x, _connection_point.y + Me._minimum_extension_supply_side_b), VDFTypes.FeederSide.Two)
+            Dim bdrg As VDFTypes.Bridge = New VDFTypes.Bridge(Me._bridge_extent_side_b)
+            bdrg._layout_dependents_figure(Algo._top)
+            Me.Internal._install_external_device_at(bdrg, 0, 0, VDFTypes.FeederSide.Two)
+        End Sub
+
+        Public Overrides Sub _Regrow()
+            Me.Internal._draw_ways()
+            ' An unassigned UInteger is 0, so only way 0 is reset here.
+            Dim index As UInteger
+            Me.Internal._reset_connections(index)
+            Me._prepare_devices_side_b()
+        End Sub
+
+        ''' <summary>
+        ''' This override does nothing, so no device labels are recreated for this element.
+        ''' </summary>
+        Public Overrides Sub _recreate_db_labels()
+
+        End Sub
+        Public Overrides Sub _SendForLayout(ByVal where As Primitives.CircuitOM)
+            Dim root_container As Layouts.RootContainer = Me._obtain_root_container()
+            If root_container IsNot Nothing Then
+                ' Both conditions are always evaluated. Only LayoutOM targets are sent for layout.
+                If Not Me._no_layout And Not root_container.NoLayout Then
+                    Dim layo As Primitives.LayoutOM = TryCast(where, Primitives.LayoutOM)
+                    If layo IsNot Nothing Then
+                        _LayoutService(where, True)
+                    End If
+
+                End If
+            End If
+        End Sub
+        Public Overrides Sub _SendForLayout(ByVal where As Primitives.CircuitOM, ByVal index As UInteger)
+            Dim root_container As Layouts.RootContainer = Me._obtain_root_container()
+            If root_container IsNot Nothing Then
+                If Not Me._no_layout And Not Me._obtain_root_container.NoLayout Then
+                    Dim layo As Primitives.LayoutOM = TryCast(where, Primitives.LayoutOM)
+                    If layo IsNot Nothing Then
+                        _LayoutService(where, index, True)
+                    End If
+
+                End If
+            End If
+        End Sub
+        ''' <summary>
+        ''' The circuit argument is ignored, and the whole source is laid out again.
+        ''' </summary>
+        Public Overrides Sub LayoutDistributionCircuit(ByVal circuit As Primitives.CircuitOM)
+            Me.Layout(True)
+        End Sub
+        Public Overrides Sub LayoutDistributionCircuit(ByVal circuit As Primitives.CircuitOM, ByVal index As UInteger)
+            Me.Layout(True)
+        End Sub
+        ''' <summary>
+        ''' This always works on the active switchboard, never on the one passed. Supplies are
+        ''' replaced first. Manual mode only redraws the conductor. Automatic mode requests layout
+        ''' unless this element is the switchboard's layout manager.
+        ''' </summary>
+        Protected Function _handle_switchboard(ByVal _switchboard As Primitives.SwitchBoardOM)
+            If _switchboard IsNot Nothing Then
+                _switchboard = _switchboard.ActiveSwitchboard
+                _switchboard._replace_supplies(True)
+                If _switchboard.IsManualMode Then
+                    _switchboard.RaiseDrawConductor()
+                Else
+                    If _switchboard.LayoutManager IsNot Me Then
+                        _switchboard.RaiseNeedLayout()
+                    End If
+                End If
+            End If
+        End Function
+        Public Overrides Sub Layout(Optional ByVal _final_circuits As Boolean = True)
+            If Me.Atoms(0) IsNot Nothing Then
+                Dim tttt As Primitives.SwitchBoardOM = TryCast(Me.Atoms(0), Primitives.SwitchBoardOM)
+                If tttt Is Nothing Then
+                    ' The flag blocks Origin updates while _playout moves the circuit. It is
+                    ' cleared before conductors are drawn, so conductor drawing sees normal origin
+                    ' handling.
+                    Me._running_layout = True
+                    Dim internal_dev = Me.Internal
+                    Me._playout(Me.Atoms(0), internal_dev, internal_dev.BoundingBox, Me.pX, Me.pY)
+                    Me._running_layout = False
+                    Me._pdraw_conductor(Me.Atoms, Me.Internal, Me.Atoms(0))
+                Else
+                    _handle_switchboard(tttt)
+                End If
+            Else
+                ' With no atoms, only a linked switchboard is handled. With neither, Layout does
+                ' nothing.
+                If Me.__switch_board IsNot Nothing Then
+                    _handle_switchboard(Me.__switch_board)
+                End If
+            End If
+        End Sub
+        Protected Overrides Sub _playout(ByVal atom As Primitives.CircuitOM, ByVal _source As Object, ByVal groupbox As MiviTro.Geometry.Box, ByVal pX As Double, ByVal pY As Double)
+            ' The match is on the exact runtime type. A subclass of Left, Right, Bottom or Top, or
+            ' any other Relative, places nothing. Left and Right use the vertical arrangement, and
+            ' Bottom and Top use the horizontal one.
+            Select Case Me.T1.GetType()
+                Case GetType(Algo.Left)
+                    Algo._mgl(Of Algo.Left, Algo.Vertical)._LayoutPowerSource(atom, _source, groupbox, pX, pY)
+                Case GetType(Algo.Right)
+                    Algo._mgl(Of Algo.Right, Algo.Vertical)._LayoutPowerSource(atom, _source, groupbox, pX, pY)
+                Case GetType(Algo.Bottom)
+                    Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._LayoutPowerSource(atom, _source, groupbox, pX, pY)
+                Case GetType(Algo.Top)
+                    Algo._mgl(Of Algo.Top, Algo.Horizontal)._LayoutPowerSource(atom, _source, groupbox, pX, pY)
+            End Select
+        End Sub
+        Public Overrides Sub _HandleAdjustmentDistributionCircuits(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
+            Layout()
+        End Sub
+        Public Overrides Sub _HandleAdjustment(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
+            Layout()
+        End Sub
+        ''' <summary>
+        ''' No bridge is initialized on this element.
+        ''' </summary>
+        Protected Overrides Function _initialize_bridge() As Boolean
+            Return False
+        End Function
+        Protected Overrides Sub _InitializeDevices(ByVal _circuit As Primitives.CircuitOM, ByVal _in_index As System.UInt32, ByVal _side As VDFTypes.FeederSide)
+            Me._transfer_devices_from_node(_circuit)
+            If _circuit.Devices IsNot Nothing Then
+                ' Only the first device list of the circuit is transferred.
+                Dim _devices As LinkedList(Of VDFTypes.BaseShape) = _circuit.Devices.Item(0)
+                Me._initialize_devices_internal(_devices, _in_index, 0, _side)
+            End If
+            If _circuit.ExternalDevices IsNot Nothing Then
+                Dim _devices As LinkedList(Of VDFTypes.BaseShape) = _circuit.ExternalDevices
+                Me._initialize_external_devices_internal(_devices, _in_index, _side)
+            End If
+        End Sub
+        Public Overrides Sub DrawConductor(ByVal who As Primitives.CircuitOM)
+
+        End Sub
+        Protected Overrides Sub _recreate_tree_node_collection()
+
+        End Sub
+        Public Overrides Sub Collapse(ByVal index As UInteger)
+
+        End Sub
+        Public Overrides Sub Expand(ByVal index As UInteger)
+
+        End Sub
+        Public Overrides Sub Page(ByVal circuit As Primitives.CircuitOM, Optional ByVal force_layer As MiviTro.Professional.vdPrimaries.vdLayer = Nothing)
+
+        End Sub
+        Public Overrides Sub Restore(ByVal circuit As Primitives.CircuitOM)
+
+        End Sub
+
+        Public Overrides Sub DrawConductorGroups(ByVal who As Primitives.CircuitOM)
+            ' Conductors are drawn for non-switchboard circuits only.
+            If TryCast(who, Primitives.SwitchBoardOM) Is Nothing Then
+                Me._pdraw_conductor(Me.Atoms, Me.Internal, who)
+            End If
+        End Sub
+        Public Overrides Sub DrawConductorGroupsAutoMode(ByVal who As Primitives.CircuitOM)
+            Me.DrawConductorGroups(who)
+        End Sub
+        ''' <summary>
+        ''' Normal initialization does not copy the switchboard link or receiving_layout.
+        ''' </summary>
+        Public Overrides Function clone_no_children() As Primitives.ExposedLayoutOM
+            Return New SingleSource(Me, Elements.InitializationMethod.Normal)
+        End Function
+        Public Overrides Function clone() As Primitives.ExposedOM
+            Return New SingleSource(Me)
+        End Function
+
+
+        Public Overrides Sub Add(ByVal who As Primitives.CircuitOM, ByVal index As UInteger)
+            MyBase.Add(who, index)
+        End Sub
+        Protected Sub _check_to_remove_as_switch_board(ByVal _circuit As Primitives.LayoutOM)
+            Dim sb As Primitives.SwitchBoardOM = TryCast(_circuit, Primitives.SwitchBoardOM)
+            ' The link is cleared on any removal, except for a switchboard whose supply is
+            ' currently changing.
+            If sb Is Nothing OrElse Not sb.ChangingSupply Then
+                Me.switch_board = Nothing
+            End If
+
+        End Sub
+        Public Overrides Sub Remove(ByVal where As Primitives.CircuitOM, Optional ByVal remove_devices As Boolean = True, Optional ByVal dispose As Boolean = True)
+            MyBase.Remove(where, remove_devices, dispose)
+            _check_to_remove_as_switch_board(where)
+        End Sub
+        Public Overrides Sub Remove(ByVal index As UInteger, Optional ByVal remove_devices As Boolean = True, Optional ByVal dispose As Boolean = True)
+            ' The atom is read before the base removal, because the index no longer refers to it
+            ' afterwards.
+            Dim atom As Primitives.CircuitOM = Me.Atoms(index)
+            MyBase.Remove(index, remove_devices, dispose)
+            _check_to_remove_as_switch_board(atom)
+        End Sub
+        Public Overrides Sub Cut(ByVal where As Primitives.CircuitOM, Optional ByVal remove_devices As Boolean = True)
+            ' remove_devices is not passed to the base Cut.
+            MyBase.Cut(where)
+            _check_to_remove_as_switch_board(where)
+
+        End Sub
+        Public Overrides Sub _reset_connections_from_phase(ByVal index As System.UInt32, ByVal phase As ElectricalOMCommon.Elements.Phase, ByVal side As VDFTypes.FeederSide)
+            Me.Internal._reset_connections(index, side)
+        End Sub
+
+        Protected Overrides Sub _reset_external_connection(ByVal feeder As Primitives.DeviceManager, ByVal _index As UInteger, Optional ByVal _index_offset As UInteger = 0, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
+            ' The external connection is reset to a copy of the current connection point before
+            ' the devices are repositioned.
+            Dim con As MiviTro.Geometry.gPoint = New MiviTro.Geometry.gPoint(feeder.Connection(CUShort(_index), side))
+            feeder._external_device_connection(CUShort(_index), con, side)
+            feeder._reposition_external_devices(CInt(_index), side)
+        End Sub
+        Public Overrides Sub RemoveAllDevices(ByVal index As UInteger, ByVal ph As ElectricalOMCommon.Elements.Phase, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
+
+            Me._check_undo()
+            Dim feeder As VDFTypes.CustomFeeder = Me.Internal
+
+            Dim t_node As ElectricalOMCommon.supply = Me.TreeNode
+
+            ' The special device labels are read before all devices are removed and reinstalled
+            ' afterwards with their old labels. An unused special device gets a Nothing label.
+            Dim sslabelone As VDFTypes.LabelProperties
+            Dim sslabeltwo As VDFTypes.LabelProperties
+            Dim sslabelthree As VDFTypes.LabelProperties
+            Dim sslabelfour As VDFTypes.LabelProperties
+            If t_node.UsingSpecialDeviceOne Then
+                sslabelone = Me.Internal._get_special_device_one_label_one()
+            End If
+            If t_node.UsingSpecialDeviceTwo Then
+                sslabeltwo = Me.Internal._get_special_device_two_label_one()
+            End If
+            If t_node.UsingSpecialDeviceThree Then
+                sslabelthree = Me.Internal._get_special_device_three_label_one()
+            End If
+            If t_node.UsingSpecialDeviceFour Then
+                sslabelfour = Me.Internal._get_special_device_four_label_one()
+            End If
+
+            ' The side argument is ignored. Devices are always removed from FeederSide.One.
+            feeder._remove_all_devices(index, VDFTypes.FeederSide.One)
+            Me._install_special_device_one_internal(Nothing, sslabelone)
+            Me._install_special_device_two_internal(Nothing, sslabeltwo)
+            Me._install_special_device_three_internal(Nothing, sslabelthree)
+            Me._install_special_device_four_internal(Nothing, sslabelfour)
+            feeder._reset_connections(VDFTypes.FeederSide.One)
+
+        End Sub
+        Protected Overrides Sub _ways_repositioned(ByVal _r As Algo.Relative, ByVal who As VDFTypes.LinearArrangement, ByVal feeder As Primitives.DeviceManager, ByVal _index As System.UInt32, Optional ByVal _index_offset As System.UInt32 = 0, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
+            ' Only FeederSide.One is repositioned. Calls for other sides do nothing.
+            If side = VDFTypes.FeederSide.One Then
+                Dim _px As Double = _r._pX(1)
+                Dim _py As Double = _r._pY(1)
+                Dim sindex As UInteger = _index
+                ' This is the conductor extension length used for every way on side One.
+                Dim ce = 0.15
+                Dim atom As Primitives.CircuitOM = Groups.Functions._find_element_from_way(_index, _index_offset, Me.Atoms)
+                If atom Is Nothing Then
+                    ' _index is restored from sindex before the second search, so the
+                    ' ManagedSwitchboards lookup starts from the caller's way.
+                    _index = sindex
+                    atom = Groups.Functions._find_element_from_way(_index, _index_offset, Me.ManagedSwitchboards)
+                End If
+                Dim einde As Boolean = feeder._expand_if_necessary(_index, side)
+                Dim _connection_point As MiviTro.Geometry.gPoint = New MiviTro.Geometry.gPoint(who._connections(_index))
+
+                feeder._remove_conductor_extensions(_index, side)
+
+                Dim cext As VDFTypes.ConductorExtension = New VDFTypes.ConductorExtension(ce)
+                cext._layout_dependents_figure(_r)
+
+                feeder._extension_connection(_index, _connection_point, side)
+                feeder.install_conductor_extension(cext, _index, side)
+                ' A zero horizontal factor means the arrangement runs vertically, so the external
+                ' connection is offset along y by _r._pY(ce). Otherwise it is offset along x by
+                ' _r._pX(ce).
+                If _px = 0 Then
+                    feeder._external_device_connection(_index, New MiviTro.Geometry.gPoint(_connection_point.x, _connection_point.y + _r._pY(ce)), side)
+                Else
+                    feeder._external_device_connection(_index, New MiviTro.Geometry.gPoint(_connection_point.x + _r._pX(ce), _connection_point.y, 0), side)
+                End If
+                feeder._reposition_external_devices(CInt(_index), side)
+                ' The way is collapsed only if _expand_if_necessary reported that it had expanded
+                ' it.
+                If einde Then
+                    feeder._collapse_if_necessary(_index, side)
+                End If
+            End If
+        End Sub
+        Protected Overrides Sub _apply_phase(ByVal _circuit As Primitives.CircuitOM, ByVal node As ElectricalOMCommon.Tree.TreeNode)
+            _circuit.Phase = Me.Phase
+            _apply_phase_labels(_circuit)
+        End Sub
+
+        Protected Overridable Sub _NodeAddedSwitchBoard(ByVal node As ElectricalOMCommon.Tree.TreeNode)
+            With CObj(node)
+                Dim _displacement As MiviTro.Geometry.gPoint
+
+                Dim real_index As UInteger = Me._find_real_index_from_node_index(node, Me._source.TreeNode)
+                Dim _root As RootContainer = Me._obtain_root_container
+
+
+                Dim _circuit As Primitives.CircuitOM = TryCast(node.ExtendedTag, Primitives.CircuitOM)
+                If _circuit IsNot Nothing Then
+                    ' The origin is recorded before installation and subtracted after it. The
+                    ' switchboard is shifted by the difference: an origin moving from (10,0) to
+                    ' (12,0) gives (-2,0).
+                    _displacement = New MiviTro.Geometry.gPoint(Me.Origin(False))
+                    Me._apply_phase(_circuit, node)
+
+
+                    Dim myswitch As Primitives.SwitchBoardOM = _circuit
+                    ' Regrow is disabled and re-enabled only if it was not already off. This
+                    ' avoids a second Regrow and avoids re-enabling something the caller disabled.
+                    Dim noregrow As Boolean = myswitch.NoRegrow
+                    Dim guidddd As Guid
+                    If Not noregrow Then
+                        guidddd = myswitch.DisableRegrow()
+                    End If
+                    ' A copy is installed at position 0 without matching orientation or changing
+                    ' the tree selection.
+                    If Not Me.Copying Then
+                        Me._make_orientation_same(_circuit, False)
+
+
+
+                        myswitch.InstallPowerSupply(Me, Me._obtain_root_container, real_index)
+                        Me.TreeNode.TreeView.SelectedNode = Me.TreeNode
+                    Else
+                        myswitch.InstallPowerSupplyAt(Me, 0, Me._obtain_root_container, real_index)
+                    End If
+                    If Not noregrow Then
+                        myswitch.EnableRegrow(guidddd)
+                        myswitch.Regrow()
+                    End If
+
+                    _displacement -= Me.Origin(False)
+                    myswitch._origin_internal(_displacement)
+                    myswitch.Update()
+                Else
+
+                    _circuit = Me._create_switchboard_from_node(node)
+                    If TypeOf _circuit Is Primitives.ExtensionBoardOM Then
+                        CType(_circuit, Primitives.ExtensionBoardOM)._apply_fields_normal_layout()
+                    End If
+                    ' The node and the circuit are linked both ways before installation. A new
+                    ' switchboard takes the first free index for its phase instead of real_index.
+                    _circuit.TreeNode = node
+                    node.ExtendedTag = _circuit
+                    _circuit.Phase = Me.Phase
+
+                    Dim myswitch As Primitives.SwitchBoardOM = _circuit
+
+                    Dim guidddd As Guid = myswitch.DisableRegrow
+                    _displacement = New MiviTro.Geometry.gPoint(Me.Origin(False))
+                    Dim mytes As MiviTro.Professional.vdObjects.vdDocument = Me.Document
+                    myswitch.InstallPowerSupply(Me, Me._obtain_root_container, Me._first_available_index(_circuit.Phase))
+                    myswitch.Internal._general_label(CType(myswitch.TreeNode, ElectricalOMCommon.element).getDescriptionForSchematic())
+
+
+                    myswitch.EnableRegrow(guidddd)
+                    myswitch.Regrow()
+                    _displacement -= Me.Origin(False)
+                    myswitch._origin_internal(_displacement)
+                    myswitch.Update()
+                    Me.TreeNode.TreeView.SelectedNode = Me.TreeNode
+                End If
+            End With
+        End Sub
+        Protected Overridable Sub _NodeAddedDistributionBoard(ByVal node As ElectricalOMCommon.Tree.TreeNode)
+            With CObj(node)
+                Dim root As RootContainer = Me._obtain_root_container
+                Dim _circuit As Primitives.CircuitOM = TryCast(node.ExtendedTag, Primitives.CircuitOM)
+                Dim layout As Primitives.LayoutOM
+                Dim real_index As UInteger
+                If _circuit IsNot Nothing Then
+                    Me._apply_phase(_circuit, node)
+                    If Not Me.Copying Then
+                        real_index = Me._find_real_index_from_node_index(node, Me._source.TreeNode)
+                        Me._make_orientation_same(_circuit, False)
+                        Me._general_initialization(_circuit, node, real_index)
+                    Else
+                        ' When copying, the index comes from the last coord entry instead of the
+                        ' tree position.
+                        real_index = _circuit.coord(_circuit.coord.Length - 1)._val
+                        Me._AddCopy(_circuit, real_index)
+                    End If
+
+                Else
+                    ' Layout stays disabled while the circuit is created and initialized. The
+                    ' layout handler is also paused while Modules is set to ways_value * type.
+                    ' Both are re-enabled before the initial layout is sent.
+                    Dim guiddddddddd As Guid = Me.DisableLayout
+                    real_index = Me._find_real_index_from_node_index(node, Me._source.TreeNode)
+                    _circuit = Me._create_distribution_circuit_from_node(node)
+                    _circuit.TreeNode = node
+                    node.ExtendedTag = _circuit
+                    _circuit.Phase = Me.Phase
+                    Me._general_initialization(_circuit, node, real_index)
+
+                    layout = _circuit
+                    Dim guidddddddddd_2 As Guid = layout.DisableLayoutHandlerAfter
+                    CType(_circuit, Primitives.GroupOM).Modules = .ways_value * .type
+                    layout.EnableLayoutHandlerAfter(guidddddddddd_2)
+                    Me.EnableLayout(guiddddddddd)
+                    Me._SendForInitialLayout(_circuit, real_index)
+
+
+                End If
+
+
+            End With
+        End Sub
+        Public Overrides Sub _AddNode(ByVal node As ElectricalOMCommon.Tree.TreeNode)
+            With CObj(node)
+                ' Both operands are always evaluated. Busbar trunking switchboards take the
+                ' distribution board path.
+                If .IsSwitchBoard And Not .BusBarTrunkingSystem Then
+                    Me._NodeAddedSwitchBoard(node)
+                Else
+                    Me._NodeAddedDistributionBoard(node)
+                End If
+                ' Receiver blocks are updated only for element nodes attached to a tree view.
+                If node.TreeView IsNot Nothing Then
+                    If TypeOf node Is ElectricalOMCommon.element Then
+                        ElectricalOMCommon.element.UpdateDownReceiverBlockByNode(node)
+                    End If
+
+                End If
+
+            End With
+        End Sub
+
+        Public Overrides Sub _return_to_normal_mode()
+            ' This guard stops re-entry while downstream elements return to normal mode.
+            If Not Me._returning_to_normal_mode Then
+                Me._returning_to_normal_mode = True
+                If Me._presentation_mode Then
+                    ' Positions are captured before the flag flips, so they describe the layout in
+                    ' presentation mode.
+                    Dim pos As List(Of Groups.PositionInformation) = Me._position_information()
+                    Me._presentation_mode = False
+                    Me._return_to_normal_mode_downstream(pos)
+                End If
+                Me._returning_to_normal_mode = False
+            End If
+        End Sub
+        Public Overrides Sub _put_into_presentation_mode()
+            If Not Me._putting_into_presentation_mode Then
+                Me._putting_into_presentation_mode = True
+                ' With no atoms, nothing changes and _presentation_mode keeps its value.
+                If Me.Atoms.Count = 0 Then
+
+                Else
+                    If Not Me._presentation_mode Then
+                        Dim pos As List(Of Groups.PositionInformation) = Me._position_information()
+                        Me._presentation_mode = True
+                        ' Orientation is adjusted before downstream preparation, which uses the
+                        ' positions captured beforehand.
+                        Me._handle_orientation_for_presentation_mode()
+                        Me._prepare_presentation_downstream(pos)
+                    End If
+                End If
+                Me._putting_into_presentation_mode = False
+            End If
+        End Sub
+
+    End Class
+End Namespace

@@ -1,0 +1,848 @@
+Imports MiviTro.Geometry
+Imports PelmeRa.Primitives
+
+Namespace Layouts
+    <Serializable> _
+    Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {Groups.BasicContainer(Of CircuitOM), New}) : Inherits Layouts.BaseExtensionBoard(Of SourceType, ContainerType)
+        Implements PelmeRa.Primitives.SwitchBoardOM
+
+
+        ''' <summary>
+        ''' Finds the coupled board whose tree node is db. It installs the cable conductor at that
+        ''' board's position, then the CPD and RCD at the protection position from SuppliesIndexes.
+        ''' If no board matches, nothing changes.
+        ''' </summary>
+        Public Function UpdateSupplyFromTreeNode(db As ElectricalOMCommon.db)
+
+            Dim c As CircuitOM
+            Dim sb As SwitchBoardOM = Nothing
+            For Each c In Switchboards
+                If Not c Is Nothing Then
+                    If CType(c, SwitchBoardOM).TreeNode Is db Then
+                        sb = CType(c, SwitchBoardOM)
+                        Exit For
+                    End If
+                End If
+            Next
+
+            If Not sb Is Nothing Then
+                Dim index As Integer = Switchboards.IndexOf(sb)
+                ' Switchboards, Supplies and SuppliesIndexes are indexed alike. The protective
+                ' devices go to the mapped index, not the board index.
+                Dim index_prot_source As Integer = SuppliesIndexes(index)
+                CType(sb.Internal, VDFTypes.MultiPowerSource).install_conductor(index, db.CableLabelForSchematic, Nothing, db)
+                If db.useCPD Then
+                    CType(Supplies(index), LayoutOM)._install_protective_device_cpd(db,
+                                                                  index_prot_source, Nothing, Nothing)
+                End If
+                If db.use_rcd Then
+                    CType(Supplies(index), LayoutOM)._install_protective_device_rcd(db,
+                                                                  index_prot_source, Nothing, Nothing)
+                End If
+                ' Regrow runs after every install so that the board shows the new conductor and
+                ' devices together.
+                sb.Regrow()
+            End If
+
+        End Function
+
+        ''' <summary>
+        ''' Returns one two-item ArrayList per match: item 0 is the supplying db, and item 1 is the
+        ''' colour of its child node. Slots missing a board or a supply are skipped. The list is
+        ''' empty when nothing matches.
+        ''' </summary>
+        Function getConnectedSuppliesColors() As List(Of ArrayList)
+
+            Dim coll As New List(Of ArrayList)
+
+            For i As Integer = 0 To Me.Switchboards.Length - 1
+                If Not Me.Switchboards(i) Is Nothing AndAlso Not Me.Supplies(i) Is Nothing Then
+                    Dim c As CircuitOM = Me.Supplies(i)
+                    If TypeOf c Is GroupOM Then
+                        If TypeOf c.TreeNode Is ElectricalOMCommon.db Then
+                            Dim dbSup As ElectricalOMCommon.db = CType(c.TreeNode, ElectricalOMCommon.db)
+
+                            For Each tN As ElectricalOMCommon.Tree.TreeNode In CType(dbSup, ElectricalOMCommon.Tree.TreeNode).Nodes
+                                Dim tN1 As ElectricalOMCommon.Tree.TreeNode = tN
+
+                                ' A spare occupied by a switchboard stands for that board's tree
+                                ' node, so the feed is matched through it.
+                                If TypeOf tN Is ElectricalOMCommon.spare Then
+
+                                    With CType(tN, ElectricalOMCommon.spare)
+
+                                        If .OccupiedBySwitchboard Then
+                                            tN1 = .Switchboard.Treenode
+                                        End If
+
+                                    End With
+
+                                End If
+
+                                If tN1 Is Me.Switchboards(i).TreeNode Then
+
+                                    If TypeOf tN1 Is ElectricalOMCommon.db Then
+
+                                        Dim col As New ArrayList
+
+                                        col.Add(dbSup)
+                                        ' The colour is taken from the original child, which may
+                                        ' be the spare, not from the board it resolves to.
+                                        col.Add(CType(tN, ElectricalOMCommon.element).Color)
+                                        coll.Add(col)
+
+
+                                    End If
+                                End If
+                            Next
+
+                        End If
+                    End If
+
+                End If
+            Next
+
+            Return coll
+        End Function
+
+        ''' <summary>
+        ''' True only when this board is coupled and some board in its list is fed, at this board's
+        ''' index for that board, by a single source whose supply is hidden. The index is the
+        ''' board's position in this board's list, and it is used on that board's own supplies.
+        ''' </summary>
+        Public ReadOnly Property IsImediatedCouplingSection As Boolean
+            Get
+                Dim hasVsource As Boolean = False
+                If Me.IsCoupled Then
+                    For Each sb As SwitchBoardOM In Me._switchboards
+                        Dim index = Me._switchboards.IndexOf(sb)
+                        If TypeOf sb.Supplies(index) Is SingleSourceOM AndAlso sb.Supplies(index).Internal._hide_supply Then
+                            hasVsource = True
+                            Exit For
+                        End If
+                    Next
+
+                End If
+                Return hasVsource
+
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Untethers only when there is an effective group and the upstream db has at least one
+        ''' level.
+        ''' </summary>
+        Protected Overrides Sub _force_normal_layout_post_op()
+            Dim group As LayoutOM = _effective_group()
+            Dim leveled_om As LeveledOM = TryCast(_obtain_upstream_db(), LeveledOM)
+            If Not group Is Nothing AndAlso Not leveled_om Is Nothing AndAlso 0 < leveled_om.NumberOfLevels Then
+                _handle_untether_internal()
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Whenever a layout manager exists, the active supply index is reset to 0, even if the
+        ''' manager is not re-pointed.
+        ''' </summary>
+        Public Sub CheckFixLayoutManager(Optional force As Boolean = False)
+
+            If Not Me._layout_manager._val Is Nothing Then
+
+                Me._active_supply_index._val = 0
+                If TypeOf Me._layout_manager._val.TreeNode Is ElectricalOMCommon.db AndAlso TypeOf Me.ActiveSupply.TreeNode Is ElectricalOMCommon.db Then
+
+
+                    ' The stored supply index is the position of the active switchboard in
+                    ' _switchboards, and it is kept paired with the manager.
+                    If force Then
+                        Me._layout_manager._val = Me.ActiveSupply
+                        Me._layout_manager_supply_index._val = Me._switchboards.IndexOf(Me.ActiveSwitchboard)
+                    Else
+
+
+                        ' Without force, the manager is re-pointed only when it refers to a
+                        ' different db than the active supply.
+                        If Not CType(Me._layout_manager._val.TreeNode, ElectricalOMCommon.db) Is CType(Me.ActiveSupply.TreeNode, ElectricalOMCommon.db) Then
+
+                            Me._layout_manager._val = Me.ActiveSupply
+                            Me._layout_manager_supply_index._val = Me._switchboards.IndexOf(Me.ActiveSwitchboard)
+
+                        End If
+                    End If
+
+
+                End If
+
+            End If
+        End Sub
+
+
+        ''' <summary>
+        ''' Walks left through previous boards until it finds the left end, which has no previous
+        ''' board but does have a next one. Reached_left is ByRef and shared by every recursive
+        ''' call, so once it is set, every later call walks right instead. Each board is added as
+        ''' its ActiveSwitchboard, and Contains prevents duplicates. A board with no neighbours
+        ''' leaves the list unchanged.
+        ''' </summary>
+        Public Sub _optain_all_coupled_switchboards(ByRef list As List(Of SwitchBoardOM), ByRef reached_left As Boolean, stop_at_opened_coupler As Boolean)
+
+            If Not reached_left Then
+
+                If Me._previous_switchboard._val Is Nothing AndAlso Not Me._next_switchboard._val Is Nothing Then
+
+                    reached_left = True
+
+                    ' With stop_at_opened_coupler, the walk does not cross a coupler whose switch
+                    ' is open on the side facing the walk.
+                    If stop_at_opened_coupler Then
+                        If Not Me._next_switchboard._val._left_switch_open Then
+                            If Not list.Contains(Me._next_switchboard._val.ActiveSwitchboard) Then
+                                list.Add(Me._next_switchboard._val.ActiveSwitchboard)
+                            End If
+                            Me._next_switchboard._val._optain_all_coupled_switchboards(list, reached_left, stop_at_opened_coupler)
+                        End If
+                    Else
+
+
+                        If Not list.Contains(Me._next_switchboard._val.ActiveSwitchboard) Then
+                            list.Add(Me._next_switchboard._val.ActiveSwitchboard)
+                        End If
+                        Me._next_switchboard._val._optain_all_coupled_switchboards(list, reached_left, stop_at_opened_coupler)
+
+                    End If
+
+                    Exit Sub
+
+                ElseIf Not Me._previous_switchboard._val Is Nothing Then
+
+                    If Not stop_at_opened_coupler OrElse Not Me._previous_switchboard._val._right_switch_open Then
+
+                        If Not list.Contains(Me._previous_switchboard._val.ActiveSwitchboard) Then
+                            list.Add(Me._previous_switchboard._val.ActiveSwitchboard)
+                        End If
+
+                        Me._previous_switchboard._val._optain_all_coupled_switchboards(list, reached_left, stop_at_opened_coupler)
+                    End If
+                End If
+
+            ElseIf Not Me._next_switchboard._val Is Nothing Then
+
+                ' The first Contains check stops re-entering a next board that is already listed,
+                ' so the recursion ends.
+                If Not list.Contains(Me._next_switchboard._val) AndAlso (Not stop_at_opened_coupler OrElse Not Me._next_switchboard._val._left_switch_open) Then
+                    If Not list.Contains(Me._next_switchboard._val.ActiveSwitchboard) Then
+                        list.Add(Me._next_switchboard._val.ActiveSwitchboard)
+                        Me._next_switchboard._val._optain_all_coupled_switchboards(list, reached_left, stop_at_opened_coupler)
+                    End If
+                End If
+
+            End If
+
+        End Sub
+
+        Public Sub _condition_for_sections() Implements Primitives.SwitchBoardOM._condition_for_sections
+
+            For Each c As Primitives.SwitchBoardOM In Me.Switchboards
+                For Each cc As Primitives.CircuitOM In c.Supplies
+                    If TypeOf cc Is Primitives.BusBarTrunkingSectionOM Then
+                        CType(cc, Primitives.BusBarTrunkingSectionOM).HasOccupiedSupplyBySwitchboard = False
+                    End If
+                Next
+
+            Next
+
+        End Sub
+
+
+        Public Function GetIsClosedSwitch(ByVal index As UInt32) As Boolean Implements Primitives.SwitchBoardOM.GetIsClosedSwitch
+
+            Return Me.Internal._find_switch_closed(index)
+
+        End Function
+
+        Public ReadOnly Property FormerIndexFromSupply As UInteger
+            Get
+                Return _former_index_from_supply
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The base handler runs first, then the supplies are replaced with the modified conductor.
+        ''' </summary>
+        Protected Overrides Sub _post_modify_conductor_op()
+            MyBase._post_modify_conductor_op()
+            Me._replace_supplies(True, False)
+        End Sub
+
+        ''' <summary>
+        ''' The implicit return value starts at 0, so no supplies gives 0. Empty slots and single
+        ''' sources are not switches. For example, [single source, group, Nothing] gives 1.
+        ''' </summary>
+        Public Function _number_of_switches() As Integer Implements Primitives.SwitchBoardOM._number_of_switches
+            For i As Integer = 0 To Me._supplies.Length - 1
+                Dim supply_item As Primitives.LayoutOM = Me._supplies(i)
+                If Not supply_item Is Nothing AndAlso Not TypeOf supply_item Is Primitives.SingleSourceOM Then
+                    _number_of_switches += 1
+                End If
+            Next
+        End Function
+
+        ''' <summary>
+        ''' Adds the counts of active next boards only. Previous boards are not included. For
+        ''' example, self 2, next 1 and next-next 0 give 3.
+        ''' </summary>
+        Public Function _number_of_switches_incl() As Integer Implements PelmeRa.Primitives.SwitchBoardOM._number_of_switches_incl
+            Dim rez As Integer = Me._number_of_switches()
+            Dim sb As SwitchBoardOM = Me._get_active_next()
+            If Not sb Is Nothing Then
+                rez += sb._number_of_switches_incl
+            End If
+
+            Return rez
+
+        End Function
+
+        ''' <summary>
+        ''' Finds the feeder side of the layout manager group that holds this board's supply slot.
+        ''' It mirrors this board when its T1 type differs from that side's terminal, and flips when
+        ''' the side is Two.
+        ''' </summary>
+        Protected Overrides Sub _reorientate_to_parent()
+            Dim group As LayoutOM = TryCast(_layout_manager._val, LayoutOM)
+
+            If Not TypeOf group Is SingleSourceOM Then
+
+                Dim fs As VDFTypes.FeederSide = group._side(group._index_of(_switchboards(_layout_manager_supply_index._val)))
+
+                If Not Me.T1.GetType Is group(fs).GetType Then
+                    group._make_orientation_same(Me, fs = VDFTypes.FeederSide.Two, False)
+                End If
+
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' The active neighbour boards are the coupler links, so ways to them get this treatment.
+        ''' </summary>
+        Protected Overrides Function _exceptional_treatment_for_way(_circuit As CircuitOM)
+            Return _circuit Is Me._get_active_next Or _circuit Is Me._get_active_previous
+        End Function
+
+        Public Overrides Function _allow_change_to_way(_element As ElectricalOMCommon.element) As Boolean
+
+            Dim x As Object = _element.ExtendedTag
+
+            ' Ways tagged with an active neighbour board cannot be changed.
+            If x Is Me._get_active_next Or x Is Me._get_active_previous Then
+                _allow_change_to_way = False
+            Else
+                _allow_change_to_way = True
+            End If
+
+        End Function
+
+        Public Overrides ReadOnly Property Coupled() As Boolean
+            Get
+
+                ' Always False for this class. Coupling is reported through IsCoupled.
+                Coupled = False
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Marks the situation when a VChoose is in place
+        ''' </summary>
+        Public Overrides ReadOnly Property IsCoupled As Boolean
+            Get
+                ' Any exception while reading the coupling state counts as not coupled.
+                Try
+                    Return Me._coupled_after OrElse (Me._coupled_previously AndAlso Me.ActiveSwitchboard Is Me._switchboard_next._val) OrElse Me.ActiveSwitchboard Is Me._switchboard_previous._val OrElse (Me._coupled_previously OrElse
+                          Me._coupled_after AndAlso Me.ActiveSwitchboard Is Me._switchboard_previous._val) OrElse Me.ActiveSwitchboard Is Me._switchboard_next._val
+                Catch ex As Exception
+                    Return False
+                End Try
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Collects the boards coupled through closed couplers. It then follows ActiveSupply from
+        ''' this board while each supplier is in that set, and returns the last board reached. For
+        ''' example, if A is supplied by B and B by C, all closed, the result is C. It returns Me
+        ''' when the active supply is not a board or is outside the set.
+        ''' </summary>
+        Function getThePatentCoupledSwitchboard() As SwitchBoardOM
+
+            Dim f As List(Of SwitchBoardOM) = New List(Of SwitchBoardOM)
+            Dim reachedLeft As Boolean = False
+            Me._optain_all_coupled_switchboards(f, reachedLeft, True)
+
+            Dim c As CircuitOM = Me
+            If TypeOf Me.ActiveSupply Is SwitchBoardOM Then
+                Dim d As CircuitOM = CType(Me.ActiveSupply, CircuitOM)
+                Do While f.Contains(CType(d, SwitchBoardOM))
+                    c = d
+                    If Not TypeOf CType(d, SwitchBoardOM).ActiveSupply Is SwitchBoardOM Then
+                        Exit Do
+                    End If
+                    d = CType(CType(d, SwitchBoardOM).ActiveSupply, CircuitOM)
+                Loop
+
+            End If
+
+            Return CType(c, SwitchBoardOM)
+
+
+        End Function
+
+        ''' <summary>
+        ''' When another board is active, reads go to that board, so coupled boards share its
+        ''' source. Writes always go to this board's own base.
+        ''' </summary>
+        Public Overrides Property Source As Object
+            Get
+
+                Dim o As SwitchBoardOM = ActiveSwitchboard
+                If o Is Me Or o Is Nothing Then
+                    Return MyBase.Source
+                Else
+                    Return Me.ActiveSwitchboard.Source
+                End If
+
+            End Get
+            Set(value As Object)
+                MyBase.Source = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' When another board is active, the getter reads its conductors. The setter writes through
+        ''' that board's Source and skips this board's undo check. Writes to this board's own
+        ''' conductors record undo first.
+        ''' </summary>
+        Default Public Overrides Property Conductor(ByVal index As UInt32) As ConductorOM
+            Get
+                Dim o As SwitchBoardOM = Me.ActiveSwitchboard
+                If Not Me.ActiveSwitchboard Is Nothing AndAlso Not o Is Me Then
+                    Return Me.ActiveSwitchboard.Conductor(index)
+                Else
+                    Return MyBase.Conductor(index)
+                End If
+            End Get
+            Set(ByVal value As ConductorOM)
+                Dim o As SwitchBoardOM = Me.ActiveSwitchboard
+                If Not Me.ActiveSwitchboard Is Nothing AndAlso Not o Is Me Then
+                    Me.ActiveSwitchboard.Source.Conductor(index) = value
+                Else
+                    Me._check_undo()
+                    MyBase.Conductor(index) = value
+                End If
+            End Set
+        End Property
+
+        Public Overrides ReadOnly Property ConductorArray As ConductorOM()
+            Get
+                Dim o As SwitchBoardOM = Me.ActiveSwitchboard
+                If Not Me.ActiveSwitchboard Is Nothing AndAlso Not o Is Me Then
+                    Return o.ConductorArray
+                Else
+                    Return MyBase.ConductorArray
+                End If
+
+            End Get
+        End Property
+
+
+        Public Overrides Property Internal As Object
+            Get
+                Dim o As SwitchBoardOM = Me.ActiveSwitchboard
+                If o Is Me Or o Is Nothing Then
+                    Return MyBase.Internal
+                Else
+
+                    Return o.Internal
+                End If
+            End Get
+            Set(value As Object)
+                MyBase.Internal = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Bypasses the delegation and returns this board's own Internal.
+        ''' </summary>
+        Public ReadOnly Property InternalThis As Object
+            Get
+                Return MyBase.Internal
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Returns False when there is no previous board. The board itself never matches here.
+        ''' </summary>
+        Public Function _find_from_left(_switchboard As SwitchBoardOM) As Boolean
+            If Not Me._previous_switchboard._val Is Nothing Then
+                Dim previous As SwitchBoardOM = Me._get_active_previous
+                Return _switchboard Is previous OrElse previous._find_from_left(_switchboard)
+            End If
+        End Function
+
+        Public Function _find_from_right(_switchboard As SwitchBoardOM) As Boolean
+            If Not Me._next_switchboard._val Is Nothing Then
+                Dim _next As SwitchBoardOM = Me._get_active_next
+                Return _switchboard Is _next OrElse _next._find_from_right(_switchboard)
+            End If
+        End Function
+
+        ''' <summary>
+        ''' The effective group is always the layout manager.
+        ''' </summary>
+        Protected Overrides Function _effective_group() As LayoutOM
+            Dim retValue As LayoutOM = Me.LayoutManager
+            Return retValue
+        End Function
+
+        Public Overrides Sub NeedsRearrangement()
+            Me._effective_group().Rearrangement = True
+        End Sub
+
+        ''' <summary>
+        ''' A phase change is refused for a board with more than one supply slot, or one coupled on
+        ''' either side.
+        ''' </summary>
+        Protected Overrides Function _can_perform_phase_change() As Boolean
+            If Me._supplies.Count > 1 Or Me._coupled_previously Or Me._coupled_after Then
+                Return False
+            Else
+                Return MyBase._can_perform_phase_change
+            End If
+        End Function
+
+        Protected Overrides Sub _change_of_phase_handler_post_op()
+            Dim eoff As RootContainer = Me._obtain_root_container()
+            If Not eoff Is Nothing Then
+                Dim c As CircuitOM
+                For i As Integer = 0 To Me._supplies.Length - 1
+                    c = Me._supplies(i)
+                    If Not c Is Nothing Then
+                        ' The phase change applies to supplies of this board's own tree node, and
+                        ' to parallel-switch dbs when this db allows parallel sources.
+                        Dim cc As Boolean = (Me._switchboards(i).TreeNode Is Me.TreeNode)
+                        If Not cc AndAlso TypeOf Me.TreeNode Is ElectricalOMCommon.db AndAlso TypeOf Me._switchboards(i).TreeNode Is ElectricalOMCommon.db AndAlso
+                            CType(Me.TreeNode, ElectricalOMCommon.db).AllowParallelSources AndAlso CType(Me.TreeNode, ElectricalOMCommon.db).ParallelSwitches.Contains(CType(Me._switchboards(i).TreeNode, ElectricalOMCommon.db)) Then
+                            cc = True
+                        End If
+
+                        If cc Then
+                            Elements.PhaseFunction.ChangeOfPhaseForSwitchboardHandler(Me._switchboards(i), c, Me.TreeNode, eoff)
+                        End If
+                    End If
+                Next
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' No parent layer is requested while deserializing.
+        ''' </summary>
+        Protected Overrides Function _needs_parent_layer(_root_container As RootContainer) As Boolean
+            Return MyBase._needs_parent_layer(_root_container) And Not RootContainer._deserializing
+        End Function
+
+        ''' <summary>
+        ''' When another board is active, the orientation comes from that board.
+        ''' </summary>
+        Public Overrides Function _terminal_orientation() As System.Type
+            If Me.ActiveSwitchboard Is Me Then
+                Return Me.T2.GetType
+            Else
+                Return Me.ActiveSwitchboard._terminal_orientation
+            End If
+        End Function
+
+        ''' <summary>
+        ''' Uses MyBase._retrieve_number_of_modules, because the override below sums the whole chain
+        ''' and would count it again. Only side One is counted.
+        ''' </summary>
+        Public Overridable Function _number_of_modules_from_right(Optional ByVal _inclusive As Boolean = True) As UInt32 Implements Primitives.SwitchBoardOM._number_of_modules_from_right
+            If _inclusive Then _number_of_modules_from_right = MyBase._retrieve_number_of_modules(VDFTypes.FeederSide.One)
+            If Not Me._next_switchboard._val Is Nothing Then
+                _number_of_modules_from_right += Me._get_active_next._number_of_modules_from_right
+            End If
+        End Function
+
+        Public Overridable Function _number_of_modules_from_left(Optional ByVal _inclusive As Boolean = True) As UInt32 Implements Primitives.SwitchBoardOM._number_of_modules_from_left
+            If _inclusive Then _number_of_modules_from_left = MyBase._retrieve_number_of_modules(VDFTypes.FeederSide.One)
+            If Not Me._previous_switchboard._val Is Nothing Then
+                _number_of_modules_from_left += Me._get_active_previous._number_of_modules_from_left()
+            End If
+        End Function
+
+        ''' <summary>
+        ''' Counts the whole coupled chain. Both neighbour counts are non-inclusive, so this board
+        ''' is counted once. For example, left 3, self 4 and right 5 give 12. The _side argument is
+        ''' ignored.
+        ''' </summary>
+        Protected Overrides Function _retrieve_number_of_modules(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) As UInteger
+            Return MyBase._retrieve_number_of_modules(VDFTypes.FeederSide.One) + Me._number_of_modules_from_left(False) + Me._number_of_modules_from_right(False)
+        End Function
+
+        ''' <summary>
+        ''' Unlike the SwitchBoardOM overload, this one matches the board itself. It returns False
+        ''' at the end of the chain.
+        ''' </summary>
+        Public Function _find_from_right(_circuit As CircuitOM) As Boolean
+            If _circuit Is Me Then
+                Return True
+            Else
+                Dim c As SwitchBoardOM = Me._get_active_next
+                If Not c Is Nothing Then
+                    Return c._find_from_right(_circuit)
+                End If
+            End If
+        End Function
+
+        Public Function _find_from_left(_circuit As CircuitOM) As Boolean
+            If _circuit Is Me Then
+                Return True
+            Else
+                Dim c As SwitchBoardOM = Me._get_active_previous
+                If Not c Is Nothing Then
+                    Return c._find_from_left(_circuit)
+                End If
+            End If
+        End Function
+
+        ''' <summary>
+        ''' Returns False while disposal has begun. Otherwise the circuit counts as downstream if it
+        ''' is in the chain in either direction, or is, or lies below, a db managed on side One.
+        ''' </summary>
+        Protected Function _downstream_for_layer_transfer_left_or_right(_circuit As CircuitOM, _begun_dispose As Boolean) As Boolean
+            Dim next_switch As SwitchBoardOM = Me._get_active_next
+            Dim prev_switch As SwitchBoardOM = Me._get_active_previous
+            Dim dbs As List(Of Algo.Triplet) = Nothing
+            Dim left_dbs As IEnumerable(Of CircuitOM) = Me._obtain_managed_dbs(dbs, VDFTypes.FeederSide.One, False)
+
+            If Not _begun_dispose Then
+
+                Dim ret As Boolean = False
+
+                ret = ret Or Me._find_from_left(_circuit) Or Me._find_from_right(_circuit)
+
+                For Each g As GroupOM In left_dbs
+
+                    ret = ret Or _circuit Is g Or g._downstream_for_layer_transfer(_circuit, _begun_dispose)
+
+                Next
+
+                Return ret
+
+            End If
+        End Function
+
+        Protected Function _downstream_from_layer_transfer_self(_circuit As CircuitOM, _begun_dispose As Boolean) As Boolean
+            MyBase._downstream_for_layer_transfer(_circuit, _begun_dispose)
+        End Function
+
+        Public Overrides Function _downstream_for_layer_transfer(_circuit As CircuitOM, _begun_dispose As Boolean) As Boolean
+            Return Me._downstream_for_layer_transfer_left_or_right(_circuit, _begun_dispose) Or Me._downstream_from_layer_transfer_self(_circuit, _begun_dispose)
+        End Function
+
+        Protected Sub _box_from_left(_box As Box, _
+                      _box_for_conductors As Box,
+                      _box_no_incomer As Box) Implements Primitives.SwitchBoardOM._box_from_left
+
+            ' The undo snapshot is taken before the boxes change.
+            Me._check_undo_groupboxes()
+
+            Dim _root_container As RootContainer = Me._obtain_root_container
+
+            ' The group is removed and re-added around the box replacement so that the root
+            ' container registers it with the new box.
+            _root_container._remove_group(Me)
+            _b = New Box(_box)
+            _b_for_conductors = New Box(_box)
+            _b_no_incomer = New Box(_box_no_incomer)
+            _root_container._add_group(Me)
+
+
+            ' The same boxes are passed to every active previous board.
+            If Not Me._previous_switchboard._val Is Nothing Then
+                Dim previous As SwitchBoardOM = Me._get_active_previous
+                If Not previous Is Nothing Then
+                    previous._box_from_left(_box, _box_for_conductors, _box_no_incomer)
+                End If
+            End If
+
+        End Sub
+
+        Protected Sub _box_from_right(_box As Box, _box_for_conductors As Box, _box_no_incomer As Box) Implements PelmeRa.Primitives.SwitchBoardOM._box_from_right
+
+            Me._check_undo_groupboxes()
+
+            Dim _root_container As RootContainer = Me._obtain_root_container
+
+            _root_container._remove_group(Me)
+            _b = New Box(_box)
+            _b_for_conductors = New Box(_box)
+            _b_no_incomer = New Box(_box_no_incomer)
+            _root_container._add_group(Me)
+
+            If Not Me._next_switchboard._val Is Nothing Then
+                Dim _next As SwitchBoardOM = Me._get_active_next
+                If Not _next Is Nothing Then
+                    _next._box_from_right(_box, _box_for_conductors, _box_no_incomer)
+                End If
+            End If
+        End Sub
+
+        Protected Overridable Sub _additional_update_right(_box As Box, _box_for_conductors As Box, _box_no_incomer As Box) Implements PelmeRa.Primitives.SwitchBoardOM._additional_update_right
+
+            Me._add_circuits_boxes(_box, _box_for_conductors, _box_no_incomer)
+            MyBase._additional_update(_box, _box_for_conductors, _box_no_incomer)
+            If Not Me._next_switchboard._val Is Nothing Then
+                Dim _next As SwitchBoardOM = Me._get_active_next
+                If Not _next Is Nothing Then
+                    _next._additional_update_right(_box, _box_for_conductors, _box_no_incomer)
+                End If
+            End If
+        End Sub
+
+        Protected Overridable Sub _additional_update_left(_box As Box, _box_for_conductors As Box, _box_no_incomer As Box) Implements PelmeRa.Primitives.SwitchBoardOM._additional_update_left
+
+            Me._add_circuits_boxes(_box, _box_for_conductors, _box_no_incomer)
+            MyBase._additional_update(_box, _box_for_conductors, _box_no_incomer)
+
+            If Not Me._previous_switchboard._val Is Nothing Then
+                Dim previous As SwitchBoardOM = Me._get_active_previous
+
+                If Not previous Is Nothing Then
+                    previous._additional_update_left(_box, _box_for_conductors, _box_no_incomer)
+                End If
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Both passes start at this board, so its own circuit boxes and base update are applied in
+        ''' each pass.
+        ''' </summary>
+        Protected Overrides Sub _additional_update(_b As Box, _box_for_conductors As Box, _box_no_incomer As Box)
+            Me._additional_update_left(_b, _box_for_conductors, _box_no_incomer)
+            Me._additional_update_right(_b, _box_for_conductors, _box_no_incomer)
+        End Sub
+
+        Public Overrides Sub ShowConductor(node As ElectricalOMCommon.Tree.TreeNode)
+
+            Dim db_node As ElectricalOMCommon.db = CType(node, ElectricalOMCommon.db)
+            Dim nex As SwitchBoardOM = Me._get_active_next
+            Dim prev As SwitchBoardOM = Me._get_active_previous
+
+            ' When a neighbour feeds this board, the conductor is shown on that neighbour: Before
+            ' when it is the next board, After when it is the previous board. The node must be a
+            ' db.
+            If Me.ActiveSupply Is nex Then
+                nex._handle_coupled_conductor(db_node, Nothing, Nothing, CoupledSide.Before)
+
+            ElseIf Me.ActiveSupply Is prev Then
+
+                prev._handle_coupled_conductor(db_node, Nothing, Nothing, CoupledSide.After)
+
+            Else
+                MyBase.ShowConductor(node)
+            End If
+
+        End Sub
+
+        Public Overrides Sub HideConductor()
+
+            Dim nex As SwitchBoardOM = Me._get_active_next
+            Dim prev As SwitchBoardOM = Me._get_active_previous
+
+            ' This mirrors ShowConductor, with no node, so that the same neighbour hides it.
+            If Me.ActiveSupply Is nex Then
+                nex._handle_coupled_conductor(Nothing, Nothing, Nothing, CoupledSide.Before)
+
+            ElseIf Me.ActiveSupply Is prev Then
+
+                prev._handle_coupled_conductor(Nothing, Nothing, Nothing, CoupledSide.After)
+
+            Else
+                MyBase.HideConductor()
+            End If
+        End Sub
+
+
+        ''' <summary>
+        ''' Notes that the functionality is just for information and doesn't change neither the layout nor appearance (from user point of view) 
+        ''' </summary>
+        Public ReadOnly Property _right_switch_open As Boolean
+            Get
+                Return Me.Internal._right_switch_open
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Notes that the functionality is just for information and doesn't change neither the layout nor appearance (from user point of view) 
+        ''' </summary>
+        Public ReadOnly Property _left_switch_open As Boolean Implements SwitchBoardOM._left_switch_open
+            Get
+                ' The left coupler state is read from the previous board's right switch. With no
+                ' previous board, the switch counts as closed.
+                Dim previous As SwitchBoardOM = Me._get_active_previous
+                Return Not previous Is Nothing AndAlso previous._right_switch_open
+            End Get
+        End Property
+
+        Protected Function _main_coupled_switchboard() As Boolean
+            ' The board holding the supply has an active supply set and a supply index other than
+            ' -1.
+            Return Not Me._active_supply._val Is Nothing AndAlso Not Me._active_supply_index._val = -1
+        End Function
+
+        ''' <summary>
+        ''' Walks left across closed couplers to the board holding the supply. It returns Nothing if
+        ''' an open coupler or the chain's end comes first.
+        ''' </summary>
+        Protected Function _coupled_switchboards_supply_from_left_internal() As SwitchBoardOM Implements SwitchBoardOM._coupled_switchboards_supply_from_left_internal
+            If Me._main_coupled_switchboard Then
+                Return Me
+            ElseIf Not Me._previous_switchboard._val Is Nothing AndAlso Me._previous_switch_closed Then
+                Return Me._get_active_previous._coupled_switchboards_supply_from_left_internal
+            End If
+        End Function
+
+        Protected Function _coupled_switchboards_supply_from_right_internal() As SwitchBoardOM Implements SwitchBoardOM._coupled_switchboards_supply_from_right_internal
+            If Me._main_coupled_switchboard Then
+                Return Me
+            ElseIf Not Me._next_switchboard._val Is Nothing AndAlso Me._next_switch_closed Then
+                Return Me._get_active_next._coupled_switchboards_supply_from_right_internal
+            End If
+        End Function
+
+
+        Public Property _active_switchboard As Boolean Implements SwitchBoardOM._active_switchboard
+            Get
+                Return Me.__active_switchboard
+            End Get
+            Set(value As Boolean)
+                ' Setting the same value does nothing, and no undo is recorded.
+                If Not value = Me.__active_switchboard Then
+
+                    Me._check_undo()
+
+                    ' When the board is deactivated, the groups below it leave the root container
+                    ' before the flag clears.
+                    If value = False Then
+                        Dim root_container As RootContainer = Me._obtain_root_container()
+                        If Not root_container Is Nothing Then
+                            root_container._remove_group_all_below(Me)
+                        End If
+                    End If
+
+                    Me.__active_switchboard = value
+
+                End If
+            End Set
+        End Property
+
+    End Class
+
+End Namespace

@@ -1,0 +1,8 @@
+Namespace Primitives
+''' <summary>
+''' kind is an unrestricted String. The interface places no limit on its values.
+''' </summary>
+Public Interface CustomFigure
+    Sub SetKind(ByVal kind As String)
+End Interface
+End Namespace

@@ -1,0 +1,57 @@
+Partial Class PanelTemplate
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PanelRCDInBusbarDownLeft As Panel
+    Friend WithEvents PanelRCDInBusbarUpLeft As Panel
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Panel9 As Panel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents Panel10 As Panel
+    Friend WithEvents PanelIncomerDBDown As Panel
+    Friend WithEvents Panel11 As Panel
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Panel13 As Panel
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Panel12 As Panel
+    Friend WithEvents PanelIncomerDBUp As Panel
+    Friend WithEvents PanelIncomerDBInDownRight As Panel
+    Friend WithEvents PanelIncomerDBInUpRight As Panel
+    Friend WithEvents PanelIncomerDBInUpLeft As Panel
+    Friend WithEvents PanelIncomerDBInDownLeft As Panel
+    Friend WithEvents Label13 As Label
+    Friend WithEvents Panel14 As Panel
+    Friend WithEvents Panel15 As Panel
+    Friend WithEvents PanelRCDDBUp As Panel
+    Friend WithEvents PanelRCDDBDown As Panel
+    Friend WithEvents PanelRCDDBBetween5 As Panel
+    Friend WithEvents Panel28 As Panel
+    Friend WithEvents PanelRCDDBBetween4 As Panel
+    Friend WithEvents Panel26 As Panel
+    Friend WithEvents PanelRCDDBBetween3 As Panel
+    Friend WithEvents Panel24 As Panel
+    Friend WithEvents PanelRCDDBBetween2 As Panel
+    Friend WithEvents Panel22 As Panel
+    Friend WithEvents PanelRCDDBBetween1 As Panel
+    Friend WithEvents Label14 As Label
+    Friend WithEvents Label15 As Label
+    Friend WithEvents Label16 As Label
+    Friend WithEvents Label17 As Label
+    Friend WithEvents Label18 As Label
+    Friend WithEvents Panel16 As Panel
+    Friend WithEvents Panel18 As Panel
+    Friend WithEvents Panel20 As Panel
+    Friend WithEvents Panel23 As Panel
+    Friend WithEvents Panel27 As Panel
+    Friend WithEvents Panel32 As Panel
+    Friend WithEvents Panel41 As Panel
+    Friend WithEvents Panel29 As Panel
+    Friend WithEvents Panel42 As Panel
+    Friend WithEvents Panel30 As Panel
+    Friend WithEvents Panel43 As Panel
+    Friend WithEvents Panel33 As Panel
+    Friend WithEvents Panel44 As Panel
+    Friend WithEvents Panel34 As Panel
+    Friend WithEvents Panel45 As Panel
+    Friend WithEvents Panel35 As Panel
+End Class
