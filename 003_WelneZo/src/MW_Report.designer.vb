@@ -1,7 +1,7 @@
 Imports DevExpress.XtraReports.UI
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Partial Class MW_Report
+Partial Class MW_Report_22
     Inherits DevExpress.XtraReports.UI.XtraReport
 
     'Required by the Report Designer

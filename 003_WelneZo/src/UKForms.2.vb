@@ -369,21 +369,10 @@ Partial Public Class UKForms
 
     Private Sub CopyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyToolStripMenuItem.Click
         If Me.GridView1.FocusedRowHandle >= 0 Then
-            Dim tdp As New TaskDialogPage()
-            tdp.AllowCancel = True
-            tdp.Caption = "Copy options"
-            tdp.Heading = "Would you like to copy the certificate with a new reference number, or keep the same one?"
-            Dim btnnewno As New TaskDialogButton("New number", True, True)
-            Dim btnsameno As New TaskDialogButton("Keep the same number", True, True)
-            Dim btncancel As New TaskDialogButton("Cancel", True, True)
-            tdp.Icon = TaskDialogIcon.Information
-            tdp.Buttons.Add(btnnewno)
-            tdp.Buttons.Add(btnsameno)
-            tdp.Buttons.Add(btncancel)
-            Dim res As TaskDialogButton = TaskDialog.ShowDialog(Me, tdp, TaskDialogStartupLocation.CenterOwner)
-            ' The dialog can close without a button choice, giving Nothing, or return the Cancel
-            ' button. Both leave the list unchanged.
-            If Not res Is Nothing AndAlso Not res Is btncancel AndAlso res.ToString <> "Cancel" Then
+            ' Yes: new number, No: keep the same number.
+            Dim res As DialogResult = MessageBox.Show(Me, "Would you like to copy the certificate with a new reference number, or keep the same one?" & vbCrLf & vbCrLf & "Yes: New number" & vbCrLf & "No: Keep the same number", "Copy options", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information)
+            ' Closing the dialog or Cancel leaves the list unchanged.
+            If res <> DialogResult.Cancel Then
                 ' The copy is a clone, so the original stays in the list and UnlockDBTests runs on
                 ' the clone only.
                 Dim cr As CertificateBase = CType(Me.GridView1.GetRow(Me.GridView1.FocusedRowHandle), CertificateBase).Clone
@@ -392,7 +381,7 @@ Partial Public Class UKForms
                 ' If a new number cannot be obtained, the error is dropped and the copy keeps the
                 ' original number.
                 Try
-                    If res Is btnnewno Then cr.CertificateNumber = CreateCertificate.getCertNumber(cr.Type, True)
+                    If res = DialogResult.Yes Then cr.CertificateNumber = CreateCertificate.getCertNumber(cr.Type, True)
                 Catch ex As Exception
                 End Try
                 Functions._ProjectData(False).Certificates.Add(cr)

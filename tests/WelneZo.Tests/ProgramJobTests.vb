@@ -1,0 +1,99 @@
+Imports ElectricalOMCommon
+Imports WelneZo
+Imports WelneZo.DataSetUKFormsTableAdapters
+Imports Xunit
+
+''' <summary>Jobs of the module that rest on the database, through the module's own code.</summary>
+<Collection("UKFormsDatabase")>
+Public Class ProgramJobTests
+
+    Private Shared Sub SaveSettingsRow(fill As Action(Of DataSetUKForms.SettingsRow))
+        Dim ta As New SettingsTableAdapter()
+        Dim t As New DataSetUKForms.SettingsDataTable()
+        Dim s As DataSetUKForms.SettingsRow = t.NewSettingsRow()
+        s.ID = 1
+        fill(s)
+        t.AddSettingsRow(s)
+        ta.Update(t)
+    End Sub
+
+    <Fact>
+    Public Sub CertificateNumberUsesTheSchemeAndAdvancesOnlyWhenAsked()
+        Using db As New TempDatabase()
+            Dim ta As New CertificateNumberingTableAdapter()
+            ta.Insert(2, 41, "EICR", True, False, False)
+            Assert.Equal("EICR-" & Now.Year & "-41", CreateCertificate.getCertNumber(2, True))
+            Assert.Equal(42, ta.GetDataByType(2).Single().NextNumber)
+            Assert.Equal("EICR-" & Now.Year & "-42", CreateCertificate.getCertNumber(2))
+            Assert.Equal(42, ta.GetDataByType(2).Single().NextNumber)
+            ' A type without a scheme gives no number.
+            Assert.Equal("", CreateCertificate.getCertNumber(3, True))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SettingsRowIsReadBackBySettingsDialog()
+        Using db As New TempDatabase()
+            Assert.Null(UKFormsSettings.GetSettings())
+            SaveSettingsRow(Sub(s) s.DefaultNextInspection = "5 years")
+            Assert.Equal("5 years", UKFormsSettings.GetSettings().DefaultNextInspection)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConditionReportIsFilledFromClientAndInstallation()
+        Using db As New TempDatabase()
+            SaveSettingsRow(Sub(s) s.DefaultNextInspection = "5 years")
+            UKForms.ClientTA.Insert("c1", "Acme", "", "", "", "", "", "", "1 High St", "", "", "Leeds", "Yorks", "LS1 1AA", "")
+            UKForms.AddressTA.Insert("a1", "c1", "Warehouse", "Bob Occupier", "", "", "", "", "", "", "2 Dock Rd", "", "", "Hull", "", "HU1 2BB", "")
+            Dim c As New ElectricalInstallationConditionReport()
+            c.AssociatedClientID = "c1"
+            c.AssociatedAddressID = "a1"
+            UKForms.SetDataFromDatabase(c, Nothing, Nothing, Nothing, Nothing)
+            Assert.Equal("Acme", c.P1_Client)
+            Assert.Equal("1 High St, Leeds, Yorks", c.P1_ClientAddress)
+            Assert.Equal("Bob Occupier", c.P1_C_Occupier)
+            Assert.Equal("HU1 2BB", c.P1_C_OccupierPostCode)
+            Assert.Equal("5 years", c.P3_I_NextInspection)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MinorWorksTakesTheDefaultInstrumentFromSettings()
+        Using db As New TempDatabase()
+            UKForms.InstrumentTA.Insert("i1", "Megger", "MFT", "S123", "A9", True, True, False, True, True, True, "", New Date(2024, 1, 1), 12, "", "Multi")
+            SaveSettingsRow(Sub(s) s.DefaultInstrumentZs = "i1")
+            Dim c As New MinorWorksCertificate()
+            UKForms.SetTestInsutrumentDefaultSettings(c)
+            Assert.Equal("Sn: S123/An: A9", c.Instrument_Zs)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SharedDatabaseFolderFromDatabaseSettingsIsUsedAndCreated()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "ukforms-shared-" & Guid.NewGuid().ToString("N")) & IO.Path.DirectorySeparatorChar
+        Dim reg = Functions.ValitadeRegistry()
+        Dim oldUse = reg.GetValue("UK_Forms_UseFolder")
+        Dim oldFolder = reg.GetValue("UK_Forms_Folder")
+        UKFormsDatabase.FilePath = Nothing
+        reg.SetValue("UK_Forms_UseFolder", True)
+        reg.SetValue("UK_Forms_Folder", folder)
+        Try
+            UKForms.ReadDatabaseFolder()
+            UKForms.testConnection(True)
+            Assert.True(UKForms.DBConnctionSuccessfull)
+            Assert.Equal(folder & GlobalData.UKFroms_DbFileName, UKFormsDatabase.FilePath)
+            Assert.True(IO.File.Exists(folder & GlobalData.UKFroms_DbFileName))
+        Finally
+            If oldUse Is Nothing Then reg.DeleteValue("UK_Forms_UseFolder", False) Else reg.SetValue("UK_Forms_UseFolder", oldUse)
+            If oldFolder Is Nothing Then reg.DeleteValue("UK_Forms_Folder", False) Else reg.SetValue("UK_Forms_Folder", oldFolder)
+            GlobalData.UK_Forms_Folder_Use = False
+            GlobalData.UK_Forms_Folder = Nothing
+            Try
+                IO.Directory.Delete(folder, True)
+            Catch
+            End Try
+        End Try
+    End Sub
+
+End Class
