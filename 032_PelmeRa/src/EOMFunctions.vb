@@ -8,13 +8,13 @@ Public Module EOMFunctions
 ''' Trailing spares are added first so the colour pass numbers and colours them too, and drops
 ''' spares past ways_value.
 ''' </summary>
-Public Sub FixDBEmpties(db As ElectricalOMCommon.DistributionBoard)
+Public Sub FixDBEmpties(db As ElectricalOMCommon.db)
     FixDBWaysEnd(db)
     FixDbColors(db)
     db._FixDBWays(False)
 End Sub
 
-Public Sub FixDBWaysEnd(db As ElectricalOMCommon.DistributionBoard, Optional from_revit As Boolean = False)
+Public Sub FixDBWaysEnd(db As ElectricalOMCommon.db, Optional from_revit As Boolean = False)
     Try
         If db.isSwitchboard = False AndAlso
             db.BusBarTrunkingSection = False AndAlso
@@ -68,7 +68,7 @@ Public Sub FixDBWaysEnd(db As ElectricalOMCommon.DistributionBoard, Optional fro
     End Try
 End Sub
 
-Public Sub FixDbColors(db As ElectricalOMCommon.DistributionBoard, Optional no_removal As Boolean = False)
+Public Sub FixDbColors(db As ElectricalOMCommon.db, Optional no_removal As Boolean = False)
     If db.isSwitchboard = True Then Exit Sub
     Dim next_way As Double = 0
     Dim next_color As Drawing.Color

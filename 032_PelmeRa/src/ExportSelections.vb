@@ -1,4 +1,4 @@
-Public Class ExportSelections
+Partial Public Class ExportSelections
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Me.DialogResult = DialogResult.OK
         Me.Close()

@@ -457,8 +457,8 @@ Partial Public Class RootContainer
                         If _g2 IsNot Nothing AndAlso _g2 IsNot _g AndAlso _
                                 _g2.CompactedMode = False Then
                             Dim enter_compacted As Boolean = True
-                            If TypeOf _g2.TreeNode Is ElectricalOMCommon.DistributionBoard AndAlso _
-                                   CType(_g2.TreeNode, ElectricalOMCommon.DistributionBoard).IsMotorStarter Then
+                            If TypeOf _g2.TreeNode Is ElectricalOMCommon.db AndAlso _
+                                   CType(_g2.TreeNode, ElectricalOMCommon.db).IsMotorStarter Then
                                 enter_compacted = False
                             End If
                             If enter_compacted Then

@@ -28,13 +28,8 @@ Partial Public Class RootContainer
     <NonSerialized> Public _groups_coord As New ExtendedDictionary(Of vdLayer, OrderedSet(Of ComparableBaseOM))
     <NonSerialized> Public _Custom_Symbols As New List(Of String)
     <NonSerialized> Public _undo_history As New RootContainerUndoHistory
-    <NonSerialized> Public _layers_dictionary As New ExtendedDictionary(Of CircuitOM, vdLayer)
-    <NonSerialized> Public _layers_items_dictionary As New ExtendedDictionary(Of vdLayer, LayersItem)
-    <NonSerialized> Public _layers_labels_dictionary As New ExtendedDictionary(Of vdLayer, String)
-    <NonSerialized> Public _layers_frames_dictionary As New ExtendedDictionary(Of vdLayer, Frame)
     Public _new_frames_scale_title_block As Boolean = True
     <NonSerialized> Public _layers_trackbar_values_dictionary As New ExtendedDictionary(Of vdLayer, Integer)
-    <NonSerialized> Public _layers_backgrounds_dictionary As New ExtendedDictionary(Of vdLayer, vdLayer)
     <NonSerialized> Public _layers_vdgroups_dictionary As New ExtendedDictionary(Of vdLayer, vdGroup)
     <NonSerialized> Public _zero_layer_vdgroup As New vdGroup
     <NonSerialized> Private _pext As ExtendedMouseHandler = Function(sender As Object, e As MouseEventArgs) Nothing

@@ -412,8 +412,8 @@ Partial Public Class RootContainer
         If _board Is Nothing OrElse _picked Is Nothing Then Return _w
         Dim _sb = _board.ActiveSwitchboard
         Dim _boards = _picked.ActiveSwitchboard
-        Dim _sb_self = TryCast(_sb.TreeNode, ElectricalOMCommon.DistributionBoard)
-        Dim _picked_self = TryCast(_boards.TreeNode, ElectricalOMCommon.DistributionBoard)
+        Dim _sb_self = TryCast(_sb.TreeNode, ElectricalOMCommon.db)
+        Dim _picked_self = TryCast(_boards.TreeNode, ElectricalOMCommon.db)
         If _sb_self Is Nothing OrElse _picked_self Is Nothing OrElse Not _sb_self.isSwitchboard OrElse _sb_self.IsMotorStarter OrElse _sb_self.BusBarTrunkingSection OrElse _sb_self.BusBarTrunkingSystem Then Return _w
         'Circuit must exist
         'No busbar trunking

@@ -134,13 +134,8 @@ Partial Public Class RootContainer
     <NonSerialized()> Private _ccut As Object
     ' Multiple threads my be trying to remove elements from this object at the same time. Statements that refer to this objeect should be locked using this lock.
     <NonSerialized()> Protected _lock_redraw As Object
-    ' ComboBox on the tree view that gives the ability to the user to instantly change the layer that all elements are being drawn on.
-    <NonSerialized>
-    Friend WithEvents _layers_box As ToolStripComboBox
     <NonSerialized>
     Public _layers_box_items As List(Of LayersItem)
-    <NonSerialized>
-    Public _self_selection As Boolean ' _self_selection (SchematicsControl): exactly when running the _SelSetHandler_Schematics handler. Consider that if not then selection should only be programmatic
     <NonSerialized()> Public _dont_allow_push_To_Stack_for_gage_history As Boolean
     <NonSerialized()> Public _changing_active_supply As Boolean
     <NonSerialized()> Public _new_or_pasting_supply As Boolean ' true if a new supply is pasted or created in document
@@ -148,12 +143,10 @@ Partial Public Class RootContainer
     Public _layers As vdLayers
     <NonSerialized>
     Public _t_layers As vdLayers
-    ' Zero Layer group on which elements are freely drawn on
-    <NonSerialized>
-    Public _active_layer As vdLayer
     ' Boolean variable to indicate that the START_MOVING_ACTION is in progress
     <NonSerialized()> Private _drawing_mode As Boolean
-    <NonSerialized()> Public _suppress_change_of_frame As Boolean
+    ' The schematic's switchboards (single sources), in page order; saved under "Atoms".
+    Public Atoms As Groups.Container(Of CircuitOM)
     ' Each circuit that is copied on this dictionary gets mapped to the circuit that holds it.
     <NonSerialized()> Public _copied_circuits As ExtendedDictionary(Of CircuitOM, CircuitOM)
     ' Callbacks happen with delay, they are aimed to be carried our after page and sections have been rendered.
@@ -163,7 +156,6 @@ Partial Public Class RootContainer
     <NonSerialized()> Protected _lock As ElectricalOMCommon.Tree.TreeNode
     <NonSerialized()> Public _copying_db As Boolean
 #End Region
-    <NonSerialized()> Public _doc As vdDocument
 #Region "Undo index variables"
     <NonSerialized()> Public _undo_redo As Boolean
     <NonSerialized()> Public _making_pages As Boolean
@@ -223,8 +215,6 @@ Partial Public Class RootContainer
     <NonSerialized()> Public _grip_selection As GripSelection
 #End Region
     <NonSerialized()> Public _control As MiviTroBaseControl
-    ' This is the schematics_control that is assigned to root_container
-    <NonSerialized()> Public _schematics_control As SchematicsControl
 
 #Region "Trim values for the frame around the layout and the scale scaling factor of the layout"
     Const _pad_factor As Double = 0.01

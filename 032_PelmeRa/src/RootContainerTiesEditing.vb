@@ -275,8 +275,8 @@ Partial Public Class RootContainer
     ''' </summary>
     Private Sub _copy_tie_cable(ByVal _from As TieConnection, ByVal _to As TieConnection)
         ' The cable holder is used when it is an end of the tie, otherwise EndB.
-        Dim _db1 = TryCast((If(_from.IsEnd(_from.CableHolder), _from.CableHolder, _from.EndB)).TreeNode, ElectricalOMCommon.DistributionBoard)
-        Dim _db2 = TryCast((If(_to.IsEnd(_to.CableHolder), _to.CableHolder, _to.EndB)).TreeNode, ElectricalOMCommon.DistributionBoard)
+        Dim _db1 = TryCast((If(_from.IsEnd(_from.CableHolder), _from.CableHolder, _from.EndB)).TreeNode, ElectricalOMCommon.db)
+        Dim _db2 = TryCast((If(_to.IsEnd(_to.CableHolder), _to.CableHolder, _to.EndB)).TreeNode, ElectricalOMCommon.db)
         ' Nothing is copied unless both ends are distribution boards and different ones.
         If _db1 Is Nothing OrElse _db2 Is Nothing OrElse _db1 Is _db2 Then Return
         _record_tie_end_for_undo(_db2)

@@ -44,6 +44,15 @@ Partial Public Class SchematicsControl
     Private Root As New RootContainer
 
     ''' <summary>
+    ''' The schematic's RootContainer, as the host and the root container's own code reach it.
+    ''' </summary>
+    Public ReadOnly Property _ptr_root As RootContainer
+        Get
+            Return Root
+        End Get
+    End Property
+
+    ''' <summary>
     ''' Minimum fault sign size in screen pixels. It is converted to drawing units through
     ''' render.PixelSize.
     ''' </summary>
@@ -62,13 +71,6 @@ Partial Public Class SchematicsControl
     Public WaterMarkTransparency As Integer = 128
 
     Public underActivePolyline As Boolean = False
-
-
-    Public _multi_selections_for_resize As New List(Of vdFigure)
-    Public _multi_selections_for_create_page As New List(Of vdFigure)
-    Public _multi_selections_for_transformation As New List(Of vdFigure)
-    Public _multi_selections_for_copy_paste As New List(Of vdFigure)
-    Public _multi_selections As New List(Of vdFigure)
 
     Public SymbolPropertyShape As BaseShape = Nothing ' for symbol picture
     Public ColoringMethod As EnumColoringMethod = EnumColoringMethod.Normal

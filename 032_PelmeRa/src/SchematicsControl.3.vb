@@ -20,8 +20,6 @@ Imports MiviTro.Render
 Partial Public Class SchematicsControl
     Inherits System.Windows.Forms.UserControl
     Implements ElectricalOMCommon.IViewportHost
-
-    Public _user_figures_custom_figure As CustomFigure
     Public underSymbolFunction As Boolean
     Private _lastSelection As vdSelection
     Friend __tmp__selected__figure__supply_selection As BaseShape

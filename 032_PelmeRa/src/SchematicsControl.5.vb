@@ -28,8 +28,6 @@ Partial Public Class SchematicsControl
 #End Region
 
 
-    Public _tmp_multi_selections As List(Of vdFigure)
-
     Public Sub ListeningToSelections(startpoint As gPoint)
         If DrawingMode Then Exit Sub
 
@@ -250,10 +248,7 @@ Partial Public Class SchematicsControl
     ''' Holds what ViewportShowPage changed, so ViewportRestorePage can undo exactly those
     ''' changes.
     ''' </summary>
-    Private Class _VpPickState
-        Public Page As vdLayer
-        Public Visibility As New List(Of KeyValuePair(Of vdFigure, vdFigure.VisibilityEnum))
-        Public Frozen As New List(Of KeyValuePair(Of vdLayer, Boolean))
+    Partial Private Class _VpPickState
     End Class
 
     Private Function ViewportPages() As List(Of KeyValuePair(Of String, vdLayer)) Implements IViewportHost.ViewportPages

@@ -138,7 +138,7 @@ Partial Public Class SchematicsControl
         Public Property Value As String
     End Class
 
-    Private Class _VpPickState
+    Partial Private Class _VpPickState
         Public Page As MiviTro.Professional.vdPrimaries.vdLayer
         Public Frozen As New List(Of KeyValuePair(Of MiviTro.Professional.vdPrimaries.vdLayer, Boolean))()
         Public Visibility As New List(Of KeyValuePair(Of MiviTro.Professional.vdPrimaries.vdFigure, MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum))()

@@ -16,36 +16,21 @@ Partial Public Class SchematicsControl
     Implements IViewportHost
 
     Public StatusColorOf As Func(Of Integer, Drawing.Color)
-    Private _traced_status_draws As Dictionary(Of Integer, String)
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
-    Private Root As RootContainer
 
     Public WithEvents VdFramedControl1 As vdControls.vdFramedControl
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
-    Public WithEvents _DrawingCommands As DrawingCommands
 
     Private _dm_owner As Object
     Private _dm_getter As Func(Of Boolean)
 
 #Region "Control"
     Private _frame_selected_layer As MiviTro.Professional.vdPrimaries.vdLayer
-    Private _frame_dragging As Boolean
-    Private _frame_drag_moved As Boolean
-    Private _frame_drag_start_cursor As gPoint
-    Private _frame_drag_start_insert As gPoint
-    Private _frame_drag_redraw_watch As Stopwatch
-    Private _frame_cursor_set As Boolean
-    Private _frame_hover As Boolean
     Private Const _frame_hit_pixels As Double = 6.0
     Private Const _frame_grip_half_pixels As Double = 5.0
-    Public SequenceFaultProvider As Func(Of SequenceFault)
     Private Const SeqMinCirclePixels As Double = 9.0
-    Private Const SeqMinBoltPixels As Double = 30.0
-    Private ReadOnly _seq_marks As List(Of SequenceMark)
-    Private _seq_bolt_on As Boolean
-    Private Const SeqSignRim As Double = 0.09
     Private Const SeqSignInner As Double = 0.015
     Private Shared ReadOnly _seq_sign_core_h As Double = 0.8200000000000001
     Private Shared ReadOnly _seq_sign_half_w As Double = _seq_sign_core_h / Math.Sqrt(3) + 0.09
@@ -53,9 +38,6 @@ Partial Public Class SchematicsControl
     Private Shared ReadOnly _seq_sign_outer As List(Of gPoint) = _seq_sign_rounded(0.09)
     Private Shared ReadOnly _seq_sign_yellow As List(Of gPoint) = _seq_sign_rounded(0.015)
     Private Shared ReadOnly _seq_sign_bolt As Double(,) = {{-0.04, 0.68}, {-0.134, 0.354}, {-0.009, 0.414}, {-0.02, 0.234}, {-0.06, 0.251}, {-0.031, 0.109}, {0.046, 0.226}, {0.009, 0.229}, {0.089, 0.506}, {-0.009, 0.486}, {0.051, 0.68}}
-
-    Friend WithEvents Exportdoc As vdDocument
-    Private succ_count_exp As Integer
 
 #Region "Diagram Drawing"
 
@@ -66,37 +48,22 @@ Partial Public Class SchematicsControl
 #End Region
 
 #Region "toolbar Group"
-    Public WithEvents ActiveDoc As vdDocument
     Public WithEvents BaseControl As MiviTro.Professional.Control.MiviTroBaseControl
-    Public TreeView As Tree.TreeView
     Public PropertyGrid As System.Windows.Forms.PropertyGrid
-    Public DefaultSymbols As DefaultSymbols
     Private Default_LineType As vdLineType
     Private Default_PenColor As vdColor
     Private Default_LineWeight As Pen
-    Public _user_figures As MiviTro.Professional.vdPrimaries.vdGroup
     Public _user_figures_custom_figure As VDFTypes.CustomFigure
     Private _undo_lock_for_drawing_mode As Integer
-    Private _layers_box As ToolStripComboBox
-    Public _main As Object
     Friend WithEvents PropertyGridView As vdPropertyGrid.vdPropertyGrid
 
-    Private _saveErr As Integer
-
     Public symbolAwait As Boolean
-    Public underSymbolFunction As Boolean
-    Private AwaitSymbolCopyFrom As BaseShape
     Private LastInsert As MiviTro.Professional.vdFigures.vdInsert
 
     Public _SymbolsLibraryControl As SymbolsLibraryControl
 
-    Public WaterMark As String
-    Public WaterMarkColor As System.Drawing.Color
-    Public WaterMarkTransparency As Integer
-
 #End Region
     Private _movedVertexes As Vertexes
-    Public underActivePolyline As Boolean
     Const _threshold As Double = 0.00001
     Public _multi_selections_for_resize,
         _multi_selections_for_create_page,
@@ -106,29 +73,13 @@ Partial Public Class SchematicsControl
         _tmp_multi_selections As List(Of MiviTro.Professional.vdPrimaries.vdFigure)
 
     Public _tmp_txt_additional_comp As vdMText
-
-    Public _print_preview As Boolean
     Public CancelOpenMenuStrip As Boolean
-    Public SymbolPropertyShape As BaseShape
-    Private _lastSelection As vdSelection
 #End Region
 
 #Region "Traced Switches"
-    Public ColoringMethod As EnumColoringMethod
-    Public LoadTypeColorSubCircuit As Drawing.Color
-    Public LoadTypeColorPredefined As Drawing.Color
-    Public LoadTypeColorLoadDensity As Drawing.Color
-    Private _traced_switches_drawn As Dictionary(Of Integer, String)
 
 
 #End Region
-    Friend __tmp__selected__figure__supply_selection As BaseShape
-    Public UnderUndoStrore As Boolean
-
-    Public underZoomAction As Boolean
-
-    Public underPan As Boolean
-    Public UnderPrintCommand As Boolean
 
     Public Function StatusColor(node As Tree.TreeNode) As Drawing.Color
         If node Is Nothing OrElse node._Status = 0 OrElse StatusColorOf Is Nothing Then Return Drawing.Color.Empty

@@ -11,12 +11,6 @@ Imports MiviTro.Render
 
 Partial Public Class SchematicsControl
     Inherits System.Windows.Forms.UserControl
-
-    ' ── Movable-frame drag (one page only, via its frame figure) ──
-    ' Hovering over the frame (not over a drawing element) highlights it;
-    ' a press selects it, and a press on the grip of the selected frame
-    ' drags it until the button is released.
-    Private _frame_selected_layer As vdLayer
     Private _frame_dragging As Boolean
     ''' <summary>
     ''' Stays False when the press on the grip was only a click, so no undo entry is made.
@@ -45,13 +39,7 @@ Partial Public Class SchematicsControl
     Private _layers_box As ToolStripComboBox
     Public _main As Object
     Public _print_preview As Boolean
-    Private Shared ReadOnly _seq_sign_core_h As Double
-    Private Shared ReadOnly _seq_sign_axis As Double
-    Private Shared ReadOnly _seq_sign_outer As List(Of gPoint)
-    Private Shared ReadOnly _seq_sign_yellow As List(Of gPoint)
-    Private Shared ReadOnly _seq_sign_bolt As Double(,)
     Public WithEvents ActiveDoc As vdDocument
-    Public WithEvents BaseControl As MiviTroBaseControl
 
     ''' <summary>The frame of the active page layer that may be moved
     ''' right now, or Nothing.</summary>

@@ -1,4 +1,4 @@
-Public Class SchematicsForm
+Partial Public Class SchematicsForm
 
     ''' <summary>
     ''' Handles the form's Load event and does nothing on load.

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Layout lives in the designer file; callers fill and read the Public lists.
 ''' </summary>
-Friend Class SupplySelection
+Partial Friend Class SupplySelection
 
 
 End Class

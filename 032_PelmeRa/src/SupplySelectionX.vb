@@ -3,7 +3,7 @@ Imports PelmeRa.Primitives
 Imports PelmeRa.Groups
 Imports ElectricalOMCommon
 
-Public Class SupplySelectionX
+Partial Public Class SupplySelectionX
 
     ''' <summary>
     ''' Optional; when Nothing, no tie entries are offered.

@@ -1,5 +1,5 @@
 Imports DevExpress.Utils.Extensions
-Public Class SwitchesConfigurationForm
+Partial Public Class SwitchesConfigurationForm
     Protected _root_container As RootContainer
     Protected _new_switches_configuration_form As NewSwitchesConfiguration
     ''' <summary>

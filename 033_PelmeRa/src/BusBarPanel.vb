@@ -274,7 +274,7 @@ Imports System.Drawing.Drawing2D
         End If
     End Sub
 
-    Public Sub _install_spare_to_index(_index As UInteger, Optional _side As FeederSide = FeederSide.Left) Implements PresentationPanel._install_spare_to_index
+    Public Sub _install_spare_to_index(_index As UInteger, Optional _side As FeederSide = FeederSide.Left) Implements PresentationPanel._install_spare_to_index, PresentationPanel._install_spare_to_index
         _correct_slot_for_reversal(_index)
         If (_side = FeederSide.Left) Then
             _install_spare_to_left_panel(_index)

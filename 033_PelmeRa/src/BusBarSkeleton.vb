@@ -28,7 +28,7 @@ Imports MiviTro.Render
     Protected _right_divider As PolyLine
     Protected _ways_sections As PolyLine()
     Protected _label_rectangles As LabelRectangle()
-    Protected _slot_rectangles As Rectangle()
+    Protected _slot_rectangles As VDFTypes.Rectangle()
     Protected _way_labels As vdMText()
     Protected _slot_labels As vdMText()
     Protected _start_from_top As Boolean
@@ -60,9 +60,9 @@ Imports MiviTro.Render
             _label_rectangles(I) = CType(info.GetValue("_label_rectangle" + CStr(I), GetType(LabelRectangle)), LabelRectangle)
         Next
 
-        _slot_rectangles = System.Array.CreateInstance(GetType(Rectangle), _number)
+        _slot_rectangles = System.Array.CreateInstance(GetType(VDFTypes.Rectangle), _number)
         For I As Integer = 0 To _number - 1
-            _slot_rectangles(I) = CType(info.GetValue("_slot_rectangle" + CStr(I), GetType(Rectangle)), Rectangle)
+            _slot_rectangles(I) = CType(info.GetValue("_slot_rectangle" + CStr(I), GetType(VDFTypes.Rectangle)), VDFTypes.Rectangle)
         Next
     End Sub
 
@@ -266,9 +266,9 @@ Imports MiviTro.Render
             _label_rectangles(I) = CType(_sklt._label_rectangles(I)._clone, LabelRectangle)
         Next
 
-        _slot_rectangles = System.Array.CreateInstance(GetType(Rectangle), _sklt._slot_rectangles.Length)
+        _slot_rectangles = System.Array.CreateInstance(GetType(VDFTypes.Rectangle), _sklt._slot_rectangles.Length)
         For I As Integer = 0 To _sklt._slot_rectangles.Length - 1
-            _slot_rectangles(I) = CType(_sklt._slot_rectangles(I)._clone, Rectangle)
+            _slot_rectangles(I) = CType(_sklt._slot_rectangles(I)._clone, VDFTypes.Rectangle)
         Next
 
         _start_from_top = _sklt._start_from_top
@@ -345,13 +345,13 @@ Imports MiviTro.Render
     ''' </summary>
     Protected Sub _create_slot_rectangles()
         Dim _number As UInt32 = _number_of_modules
-        Dim _rectangle As Rectangle
+        Dim _rectangle As VDFTypes.Rectangle
         Dim _height As Double = _row_section_size()
 
-        _slot_rectangles = Array.CreateInstance(GetType(Rectangle), _number)
+        _slot_rectangles = Array.CreateInstance(GetType(VDFTypes.Rectangle), _number)
 
         For I As Integer = 0 To _slot_rectangles.Length - 1
-            _rectangle = New Rectangle(_slot_rectangle_width, _slot_rectangle_height)
+            _rectangle = New VDFTypes.Rectangle(_slot_rectangle_width, _slot_rectangle_height)
             _slot_rectangles(I) = _rectangle
         Next
 
@@ -1147,7 +1147,7 @@ Imports MiviTro.Render
         End If
 
         If _label_rectangles IsNot Nothing Then
-            For Each _rectangle As Rectangle In _label_rectangles
+            For Each _rectangle As VDFTypes.Rectangle In _label_rectangles
                 If _rectangle IsNot Nothing Then
                     _add_figure_to_entities(entities, _rectangle)
                 End If
@@ -1155,7 +1155,7 @@ Imports MiviTro.Render
         End If
 
         If _slot_rectangles IsNot Nothing Then
-            For Each _rectangle As Rectangle In _slot_rectangles
+            For Each _rectangle As VDFTypes.Rectangle In _slot_rectangles
                 If _rectangle IsNot Nothing Then
                     _add_figure_to_entities(entities, _rectangle)
                 End If

@@ -59,21 +59,21 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' Clears manual mode without recording undo and without the notification the IsManualMode
     ''' setter sends.
     ''' </summary>
-    Public Sub MakeAutoModeSilent()
+    Public Sub MakeAutoModeSilent() Implements Primitives.CircuitOM.MakeAutoModeSilent
 
         _manual_mode = False
     End Sub
     Public Sub RaiseRefreshAllDevicesCable(ByVal doCable As Boolean, _
         ByVal doCPD As Boolean, ByVal doRCD As Boolean, _
         ByVal doIncomerSC As Boolean, ByVal doIncomerEarth As Boolean, _
-        ByVal doIncomerIsolator As Boolean)
+        ByVal doIncomerIsolator As Boolean) Implements Primitives.CircuitOM.RaiseRefreshAllDevicesCable
 
 
 
     End Sub
     Public Sub SetColor(ByVal Color As Drawing.Color, _
         Optional ByVal skip_feeder As Boolean = False, _
-        Optional ByVal only_symbol As Boolean = False)
+        Optional ByVal only_symbol As Boolean = False) Implements Primitives.CircuitOM.SetColor
 
 
         _check_undo()
@@ -153,7 +153,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             End If
         End If
     End Sub
-    Public Overridable Sub _do_preparations()
+    Public Overridable Sub _do_preparations() Implements Primitives.CircuitOM._do_preparations
         Internal._redo_label()
         Internal._preparations()
     End Sub
@@ -166,7 +166,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         End Set
     End Property
     Protected _being_swapped As Boolean
-    Public Property _forced_display As Boolean
+    Public Property _forced_display As Boolean Implements Primitives.CircuitOM._forced_display
         Get
             Return __forced_display
         End Get
@@ -181,7 +181,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             End If
         End Set
     End Property
-    Public Property _hidden_for_normal_mode As Boolean
+    Public Property _hidden_for_normal_mode As Boolean Implements Primitives.CircuitOM._hidden_for_normal_mode
         Get
             Return __hidden_for_normal_mode
         End Get
@@ -252,7 +252,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         _disconnect_treenode_handlers()
 
     End Sub
-    Public Overridable Sub HandleClickFromConductor(ByVal _click As Primitives.Click, ByVal _grip_selection As Primitives.GripSelection, ByVal _object As PelmeRa.Primitives.ConductorOM)
+    Public Overridable Sub HandleClickFromConductor(ByVal _click As Primitives.Click, ByVal _grip_selection As Primitives.GripSelection, ByVal _object As PelmeRa.Primitives.ConductorOM) Implements Primitives.CircuitOM.HandleClickFromConductor
 
         ' The click data holds exactly two entries: the grip selection, then the conductor
         ' clicked.
@@ -297,12 +297,12 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' this node, this one included, drop its handlers. Removing before adding then keeps this
     ''' circuit from subscribing twice, so the node ends up feeding only this circuit.
     ''' </summary>
-    Public Overridable Sub _connect_treenode_handlers()
+    Public Overridable Sub _connect_treenode_handlers() Implements Primitives.CircuitOM._connect_treenode_handlers
         _check_treenode_subscribers()
         _disconnect_treenode_handlers_internal()
         _connect_treenode_handlers_internal()
     End Sub
-    Public Overridable Sub _disconnect_treenode_handlers()
+    Public Overridable Sub _disconnect_treenode_handlers() Implements Primitives.CircuitOM._disconnect_treenode_handlers
         _disconnect_treenode_handlers_internal()
     End Sub
     Public Sub New(ByVal Doc As Object)
@@ -417,7 +417,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         Next
 
     End Sub
-    Public Overridable Sub _add_conductor_replace_undo_action(ByVal conductor As Primitives.ConductorOM)
+    Public Overridable Sub _add_conductor_replace_undo_action(ByVal conductor As Primitives.ConductorOM) Implements Primitives.CircuitOM._add_conductor_replace_undo_action
         If _undo_active Then
 
             If _begin_undo() Then
@@ -425,14 +425,14 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             End If
         End If
     End Sub
-    Public Overridable Sub _add_conductor_ecs_undo_action(ByVal conductor As Primitives.ConductorOM)
+    Public Overridable Sub _add_conductor_ecs_undo_action(ByVal conductor As Primitives.ConductorOM) Implements Primitives.CircuitOM._add_conductor_ecs_undo_action
         If _undo_active Then
             If _begin_undo() Then
                 Functions._add_conductor_ecs_internal(Me, _undo_history, conductor)
             End If
         End If
     End Sub
-    Public Overridable Sub _add_conductor_layer_undo_action(ByVal conductor As Primitives.ConductorOM)
+    Public Overridable Sub _add_conductor_layer_undo_action(ByVal conductor As Primitives.ConductorOM) Implements Primitives.CircuitOM._add_conductor_layer_undo_action
         If _undo_active Then
 
             If _begin_undo() Then
@@ -454,7 +454,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             _group = value
         End Set
     End Property
-    Public Sub ReapplyReceiver()
+    Public Sub ReapplyReceiver() Implements Primitives.CircuitOM.ReapplyReceiver
         If Group IsNot Nothing Then
             _check_undo()
             ' A feeder re-applies the receiver of the circuit that owns it; any other circuit uses
@@ -466,7 +466,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             End If
         End If
     End Sub
-    Public Function _terminal_orientation() As Type
+    Public Function _terminal_orientation() As Type Implements Primitives.CircuitOM._terminal_orientation
         Return Me.Internal._real_receiver_orientation.GetType
     End Function
     Public Property RetainOrientation() As Boolean
@@ -523,7 +523,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' Only the first caller receives the key that EnablePrepareForCopy accepts. While the lock is
     ''' held, further calls leave both the lock and _no_prepare_for_copy unchanged.
     ''' </summary>
-    Public Function DisablePrepareForCopy() As System.Guid
+    Public Function DisablePrepareForCopy() As System.Guid Implements Primitives.CircuitOM.DisablePrepareForCopy
         If _lock_no_prepare_for_copy Is Nothing Then
 
             _check_undo()
@@ -538,7 +538,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' Only the key handed out by DisablePrepareForCopy re-enables PrepareForCopy. Any other Guid
     ''' leaves the lock in place.
     ''' </summary>
-    Public Sub EnablePrepareForCopy(ByVal _guid As System.Guid)
+    Public Sub EnablePrepareForCopy(ByVal _guid As System.Guid) Implements Primitives.CircuitOM.EnablePrepareForCopy
 
         If _lock_no_prepare_for_copy IsNot Nothing Then
 
@@ -651,7 +651,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             _requires_devices_installation = value
         End Set
     End Property
-    Public Sub PrepareForCopy()
+    Public Sub PrepareForCopy() Implements Primitives.CircuitOM.PrepareForCopy
 
         If _no_prepare_for_copy = False Then
 
@@ -721,7 +721,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' The tree view must supply the new node through the ByRef argument. The clone and its node
     ''' are then linked both ways.
     ''' </summary>
-    Public Overridable Function clone_with_treenode() As Primitives.CircuitOM
+    Public Overridable Function clone_with_treenode() As Primitives.CircuitOM Implements Primitives.CircuitOM.clone_with_treenode
         Dim new_clone = CType(clone(), Primitives.CircuitOM)
         Dim _new_node As Tree.TreeNode = Nothing
         _obtain_tree_view.NeedCopyElement(TreeNode, _new_node)
@@ -733,7 +733,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' <summary>
     ''' Creates the presentation copy only once per circuit; later calls keep the stored copy.
     ''' </summary>
-    Public Overridable Sub _prepare_for_presentation_mode()
+    Public Overridable Sub _prepare_for_presentation_mode() Implements Primitives.CircuitOM._prepare_for_presentation_mode
 
         Dim _root = _obtain_root_container()
 
@@ -774,7 +774,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' <summary>
     ''' Sets the field and the figure's layer directly, bypassing the Layer property and _layer_ok.
     ''' </summary>
-    Public Sub ForceInternalLayer(ByVal _new_layer As MiviTro.Professional.vdPrimaries.vdLayer)
+    Public Sub ForceInternalLayer(ByVal _new_layer As MiviTro.Professional.vdPrimaries.vdLayer) Implements Primitives.CircuitOM.ForceInternalLayer
 
         _check_undo()
         Me._layer = _new_layer
@@ -809,7 +809,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' Keeps the array length; every slot ends up Nothing after its conductor is removed from the
     ''' drawing and disposed.
     ''' </summary>
-    Public Sub DeleteConductors()
+    Public Sub DeleteConductors() Implements Primitives.CircuitOM.DeleteConductors
         _check_undo()
         If Me._conductor IsNot Nothing Then
             For i As Integer = 0 To Me._conductor.Length - 1
@@ -826,7 +826,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' The slot is cleared before the figure is removed. Disposal goes through _dispose_of_figure
     ''' on the figure, not conductor.Dispose. An out-of-range index is ignored.
     ''' </summary>
-    Public Sub DeleteConductor(ByVal index As UInt32)
+    Public Sub DeleteConductor(ByVal index As UInt32) Implements Primitives.CircuitOM.DeleteConductor
         _check_undo()
         If Me._conductor IsNot Nothing AndAlso index < Me._conductor.Length Then
             Dim conductor = Me._conductor(index)
@@ -870,7 +870,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' <summary>
     ''' Switchboard nodes always report manual mode, whatever _manual_mode holds.
     ''' </summary>
-    Public Property IsManualMode() As Boolean
+    Public Property IsManualMode() As Boolean Implements Primitives.CircuitOM.IsManualMode
         Get
             If _treenode IsNot Nothing Then
                 If _
@@ -920,7 +920,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' The getter refreshes the cached phase from the tree node whenever one is attached. The cache
     ''' is returned only when there is no node. Assigned values are discarded.
     ''' </summary>
-    Public Property Phase() As ElectricalOMCommon.Elements.Phase
+    Public Property Phase() As ElectricalOMCommon.Elements.Phase Implements Primitives.CircuitOM.Phase
         Get
             If TreeNode IsNot Nothing Then
                 Dim _phase As ElectricalOMCommon.Elements.Phase = element._find_phase(TreeNode)
@@ -942,14 +942,14 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             _collapsed = value
         End Set
     End Property
-    Public Function Incomer() As VDFTypes.Conductor
+    Public Function Incomer() As VDFTypes.Conductor Implements Primitives.CircuitOM.Incomer
         ''exception to the rule
         Return Internal.Incomer
     End Function
     ''' <summary>
     ''' The getter always asks the base with False, whatever _cond is passed.
     ''' </summary>
-    Public Overrides Property Origin(Optional ByVal _cond As Boolean = Nothing) As gPoint
+    Public Overrides Property Origin(Optional ByVal _cond As Boolean = Nothing) As gPoint Implements Primitives.CircuitOM.Origin
 
         Get
             Return MyBase.Origin(False)
@@ -959,7 +959,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             MyBase.Origin = value
         End Set
     End Property
-    Public Overrides WriteOnly Property Displacement(Optional ByVal _cond As Boolean = Nothing) As Object
+    Public Overrides WriteOnly Property Displacement(Optional ByVal _cond As Boolean = Nothing) As Object Implements Primitives.CircuitOM.Displacement
         Set(ByVal value As Object)
             _check_undo_ecs_matrix()
             MyBase.Displacement = value
@@ -968,7 +968,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' <summary>
     ''' Goes straight to the base setter, so a subclass override of Displacement is not run.
     ''' </summary>
-    Public WriteOnly Property QuickDisplacement() As Object
+    Public WriteOnly Property QuickDisplacement() As Object Implements Primitives.BaseOM.QuickDisplacement, Primitives.CircuitOM.QuickDisplacement
         Set(ByVal value As Object)
             _check_undo_ecs_matrix()
 
@@ -1097,13 +1097,13 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             End If
         End Set
     End Property
-    Public ReadOnly Property ConductorExtent() As Double
+    Public ReadOnly Property ConductorExtent() As Double Implements Primitives.CircuitOM.ConductorExtent
         Get
 
             Return Internal.ConductorExtent
         End Get
     End Property
-    Public WriteOnly Property c_Origin() As gPoint
+    Public WriteOnly Property c_Origin() As gPoint Implements Primitives.CircuitOM.c_Origin
 
         Set(ByVal value As gPoint)
 
@@ -1156,31 +1156,31 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         End Try
 
     End Sub
-    Public Sub RaiseDrawConductor()
+    Public Sub RaiseDrawConductor() Implements Primitives.CircuitOM.RaiseDrawConductor
         If Me._group IsNot Nothing Then
             Me._group.DrawConductor(Me)
         End If
     End Sub
 
-    Public Sub RaiseDrawConductorForMovement()
+    Public Sub RaiseDrawConductorForMovement() Implements Primitives.CircuitOM.RaiseDrawConductorForMovement
         If Me._group IsNot Nothing Then
             Me._group.DrawConductorForMovement(Me)
         End If
     End Sub
-    Public Sub RaiseNeedLayout()
+    Public Sub RaiseNeedLayout() Implements Primitives.CircuitOM.RaiseNeedLayout
         If Me._group IsNot Nothing Then
             Me._group._SendForLayout(Me)
         End If
     End Sub
-    Public Overridable Function OffsetByRelative(Of R As {New, Relative})() As gPoint
+    Public Overridable Function OffsetByRelative(Of R As {New, Relative})() As gPoint Implements Primitives.CircuitOM.OffsetByRelative
 
         Return New gPoint
     End Function
-    Public Overridable Function _off_r(Of R As {New, Relative}, D As {New, Cumulative})() As gPoint
+    Public Overridable Function _off_r(Of R As {New, Relative}, D As {New, Cumulative})() As gPoint Implements Primitives.CircuitOM._off_r
 
         Return New gPoint
     End Function
-    Public Overridable Function _off_d(ByVal groupbox As Box, ByVal sourcebox As Box) As gPoint
+    Public Overridable Function _off_d(ByVal groupbox As Box, ByVal sourcebox As Box) As gPoint Implements Primitives.CircuitOM._off_d
 
         Return New gPoint
     End Function
@@ -1188,7 +1188,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' Only takes the figures off the drawing. The conductor objects stay in the array and come
     ''' back with AddFigure.
     ''' </summary>
-    Public Sub RemoveConductors()
+    Public Sub RemoveConductors() Implements Primitives.CircuitOM.RemoveConductors
         _check_undo()
         If Me._conductor IsNot Nothing Then
             For Each conductor As Primitives.ConductorOM In Me._conductor
@@ -1221,7 +1221,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' always get the document. A collapsed circuit only stores it in Doc. While the group is
     ''' copying, the base setter is skipped.
     ''' </summary>
-    Public Overrides Property Document() As vdDocument
+    Public Overrides Property Document() As vdDocument Implements Primitives.CircuitOM.Document
         Get
             Return MyBase.Document
         End Get
@@ -1249,7 +1249,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' <summary>
     ''' When _layer_ok refuses, neither the symbol nor the conductors change layer.
     ''' </summary>
-    Public Overrides Property Layer(Optional ByVal _post_op As Boolean = Nothing) As vdLayer
+    Public Overrides Property Layer(Optional ByVal _post_op As Boolean = Nothing) As vdLayer Implements Primitives.BaseOM.Layer
         Get
 
             Return MyBase.Layer
@@ -1275,19 +1275,19 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             Next
         End If
     End Sub
-    Public Overridable Sub _force_undo_history()
+    Public Overridable Sub _force_undo_history() Implements Primitives.CircuitOM._force_undo_history
 
         If _begin_undo() Then
             _store_figure_for_undo()
         End If
     End Sub
-    Public Sub _post_reorientation(ByVal M As Matrix)
+    Public Sub _post_reorientation(ByVal M As Matrix) Implements Primitives.CircuitOM._post_reorientation
 
     End Sub
     ''' <summary>
     ''' Collects the conductor figures. A conductor whose figure cannot be added is skipped.
     ''' </summary>
-    Public Sub _reorientation(ByVal M As Matrix, ByRef collection As List(Of vdFigure))
+    Public Sub _reorientation(ByVal M As Matrix, ByRef collection As List(Of vdFigure)) Implements Primitives.CircuitOM._reorientation
 
         _check_undo_ecs_matrix()
 
@@ -1302,7 +1302,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         Next
 
     End Sub
-    Public Sub _get_conductor_figures(ByVal collection As vdGroup)
+    Public Sub _get_conductor_figures(ByVal collection As vdGroup) Implements Primitives.CircuitOM._get_conductor_figures
 
         _check_undo_ecs_matrix()
 
@@ -1317,12 +1317,12 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         Next
 
     End Sub
-    Public Sub AddFigureToGroup(ByVal group As Primitives.LayoutOM)
+    Public Sub AddFigureToGroup(ByVal group As Primitives.LayoutOM) Implements Primitives.CircuitOM.AddFigureToGroup
         _check_undo()
 
         group._RAddItem(Internal, Nothing)
     End Sub
-    Public Sub RemoveFigureToGroup(ByVal group As Primitives.LayoutOM)
+    Public Sub RemoveFigureToGroup(ByVal group As Primitives.LayoutOM) Implements Primitives.CircuitOM.RemoveFigureToGroup
         _check_undo()
 
         group._LRemoveItem(Internal, New List(Of Object))
@@ -1354,7 +1354,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     <NonSerialized()> _
     Public Event DrawConductor(ByVal who As Primitives.CircuitOM) Implements Primitives.CircuitOM.DrawConductor
     <NonSerialized()> _
-    Public Event NeedLayout(ByVal who As Primitives.CircuitOM) Implements Primitives.CircuitOM.NeedLayout
+    Public Event NeedLayout(ByVal who As Primitives.CircuitOM) Implements Primitives.CircuitOM.NeedLayout, Primitives.CircuitOM.NeedLayout
 
 
     Public Function GetEnumerator() As IEnumerator(Of gPoint) Implements System.Collections.Generic.IEnumerable(Of gPoint).GetEnumerator
@@ -1364,11 +1364,11 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     Public Function GetEnumerator_() As IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
         Return Graphic.GetEnumerator
     End Function
-    Public Sub LayoutDependentContacts(ByVal _r As Layouts.Algo.Relative)
+    Public Sub LayoutDependentContacts(ByVal _r As Layouts.Algo.Relative) Implements Primitives.CircuitOM.LayoutDependentContacts
         _check_undo()
         Internal._layout_dependents_contacts(_r)
     End Sub
-    Public Sub LayoutDependentReceiver(ByVal _r As Layouts.Algo.Relative)
+    Public Sub LayoutDependentReceiver(ByVal _r As Layouts.Algo.Relative) Implements Primitives.CircuitOM.LayoutDependentReceiver
         _check_undo()
 
         Internal._layout_dependents_receiver(_r)
@@ -1377,7 +1377,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' The origin is saved and restored so the relayout does not move the circuit. The restore goes
     ''' through the Origin setter and records another undo step.
     ''' </summary>
-    Public Sub LayoutDependentFigure(ByVal _r As Layouts.Algo.Relative)
+    Public Sub LayoutDependentFigure(ByVal _r As Layouts.Algo.Relative) Implements Primitives.CircuitOM.LayoutDependentFigure
 
         _check_undo_ecs_matrix()
 
@@ -1389,7 +1389,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
 
     End Sub
     Public Sub LayoutDependentFigure(ByVal _matrix As Matrix, _
-    Optional ByVal _side As PelmeRa.VDFTypes.FeederSide = FeederSide.One)
+    Optional ByVal _side As PelmeRa.VDFTypes.FeederSide = FeederSide.One) Implements Primitives.CircuitOM.LayoutDependentFigure
 
         _check_undo_ecs_matrix()
 
@@ -1415,12 +1415,12 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' <summary>
     ''' The tree node must be an element here; CType throws otherwise.
     ''' </summary>
-    Public Sub SymbolUpdate()
+    Public Sub SymbolUpdate() Implements Primitives.CircuitOM.SymbolUpdate
         _check_undo()
         Dim _element = CType(TreeNode, element)
         Internal._symbol_update(_element.TypeElement.SymbolName)
     End Sub
-    Public Sub ChangeOfKindHandler(ByVal _old_phase As ElectricalOMCommon.Elements.Phase)
+    Public Sub ChangeOfKindHandler(ByVal _old_phase As ElectricalOMCommon.Elements.Phase) Implements Primitives.CircuitOM.ChangeOfKindHandler
 
 
         ' Feeders and circuits without a group are left alone. The local _group shadows the field
@@ -1475,7 +1475,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
 
     End Sub
 
-    Public Overridable Sub ChangeOfPhaseHandler(ByVal _old_phase As ElectricalOMCommon.Elements.Phase)
+    Public Overridable Sub ChangeOfPhaseHandler(ByVal _old_phase As ElectricalOMCommon.Elements.Phase) Implements Primitives.CircuitOM.ChangeOfPhaseHandler
 
         ' Phase re-reads the tree node, so this compares the new phase with the old one. An
         ' unchanged phase, a missing root container or a root with change of phase disabled ends
@@ -1498,7 +1498,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         End If
     End Sub
 
-    Public Overridable Sub ChangeOfPhaseForSwitchboard()
+    Public Overridable Sub ChangeOfPhaseForSwitchboard() Implements Primitives.CircuitOM.ChangeOfPhaseForSwitchboard
 
         If Not Group Is Nothing Then
 
@@ -1510,14 +1510,14 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
                                                              _obtain_root_container())
         End If
     End Sub
-    Public Overridable Sub _add_figures_to_group(_group As vdGroup)
+    Public Overridable Sub _add_figures_to_group(_group As vdGroup) Implements Primitives.CircuitOM._add_figures_to_group
 
     End Sub
     ''' <summary>
     ''' False for disposed, swapped or ungrouped circuits, for a layer the root container does not
     ''' hold, and for a figure not registered with its document.
     ''' </summary>
-    Public Function _check() As Boolean
+    Public Function _check() As Boolean Implements Primitives.CircuitOM._check
 
         If Disposed Then Return False
         If Swapped Then Return False
@@ -1546,7 +1546,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
 
     End Function
     Public Overridable Function Reterminal(Optional ByVal source As Primitives.LayoutOM = Nothing, _
-    Optional ByRef index As UInt32 = 0) As gPoint
+    Optional ByRef index As UInt32 = 0) As gPoint Implements Primitives.CircuitOM.Reterminal
 
 
         Return Graphic._reterminal()
@@ -1556,20 +1556,20 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         _check_undo()
         Return Graphic._terminal
     End Function
-    Public Sub InstallContactDevice(ByVal device As VDFTypes.Device)
+    Public Sub InstallContactDevice(ByVal device As VDFTypes.Device) Implements Primitives.CircuitOM.InstallContactDevice
         _check_undo()
         Internal._install_contact_device_on_end(device)
         Update()
         _notify_layout_manager(True)
     End Sub
-    Public Sub InstallContactDeviceAt(ByVal device As VDFTypes.Device, ByVal lindex As UInt32)
+    Public Sub InstallContactDeviceAt(ByVal device As VDFTypes.Device, ByVal lindex As UInt32) Implements Primitives.CircuitOM.InstallContactDeviceAt
         _check_undo()
         Internal.install_contact_device_at(device, lindex)
         Update()
         _notify_layout_manager(True)
     End Sub
 
-    Public Sub RemoveContactDeviceAt(ByVal lindex As UInt32)
+    Public Sub RemoveContactDeviceAt(ByVal lindex As UInt32) Implements Primitives.CircuitOM.RemoveContactDeviceAt
         _check_undo()
         Internal.remove_contact_device_at(lindex)
         Update()
@@ -1830,12 +1830,12 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             End If
         End If
     End Sub
-    Public Sub _conductor_label(ByVal label As String)
+    Public Sub _conductor_label(ByVal label As String) Implements Primitives.CircuitOM._conductor_label
         _check_undo()
         Internal._conductor_label(label)
         Update()
     End Sub
-    Public Sub _general_label(ByVal label As String)
+    Public Sub _general_label(ByVal label As String) Implements Primitives.CircuitOM._general_label
 
         _check_undo()
 
@@ -1861,7 +1861,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' label kept by the group. Other labels are rewritten only when text already exists and
     ''' differs, so a label that is Nothing is never created here.
     ''' </summary>
-    Public Sub GeneralDescription(Optional ByVal CalcUpdate As Boolean = False)
+    Public Sub GeneralDescription(Optional ByVal CalcUpdate As Boolean = False) Implements Primitives.CircuitOM.GeneralDescription
         If TypeOf TreeNode Is element Then
 
             Dim _element = CType(TreeNode, element)
@@ -1893,7 +1893,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             End If
         End If
     End Sub
-    Public Function CableSymbolizationString() As String
+    Public Function CableSymbolizationString() As String Implements Primitives.CircuitOM.CableSymbolizationString
         Return CType(TreeNode, element).CableLabelForSchematic
     End Function
     Public Sub _CableSymbolization()
@@ -1902,13 +1902,13 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' <summary>
     ''' redraw and for_refresh do not change what this method does.
     ''' </summary>
-    Public Overridable Sub CableSymbolization(Optional ByVal redraw As Boolean = True, Optional ByVal for_refresh As Boolean = False)
+    Public Overridable Sub CableSymbolization(Optional ByVal redraw As Boolean = True, Optional ByVal for_refresh As Boolean = False) Implements Primitives.CircuitOM.CableSymbolization
 
         _check_undo()
         _CableSymbolization()
 
     End Sub
-    Public Overridable Sub IncomerDevice()
+    Public Overridable Sub IncomerDevice() Implements Primitives.CircuitOM.IncomerDevice
 
         If Me._group IsNot Nothing Then
             _check_undo()
@@ -1916,7 +1916,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             Me._group._handle_incomer_device(DirectCast(Me.TreeNode, element), Me)
         End If
     End Sub
-    Public Overridable Sub _add_to_layers_dictionary(ByVal _root_container As RootContainer, ByVal _layer As vdLayer)
+    Public Overridable Sub _add_to_layers_dictionary(ByVal _root_container As RootContainer, ByVal _layer As vdLayer) Implements Primitives.CircuitOM._add_to_layers_dictionary
 
         _root_container._layers_dictionary(Me) = _layer
 
@@ -1988,7 +1988,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' Handlers are removed while _graphic still points at the old shape and added once the new one
     ''' is in place. Swapping this order would leave the old shape wired to this circuit.
     ''' </summary>
-    Public Overridable Sub _replace_graphic(ByVal _graphic As VDFTypes.BaseShape)
+    Public Overridable Sub _replace_graphic(ByVal _graphic As VDFTypes.BaseShape) Implements Primitives.CircuitOM._replace_graphic
 
         _disconnect_graphics_handlers()
         CType(Graphic, Object).Deleted = True
@@ -2020,43 +2020,43 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             Return _conductor
         End Get
     End Property
-    Public Function _remove_db_labels() As Boolean
+    Public Function _remove_db_labels() As Boolean Implements Primitives.CircuitOM._remove_db_labels
 
         Return Internal._remove_db_labels
     End Function
-    Public Sub _recreate_db_labels()
+    Public Sub _recreate_db_labels() Implements Primitives.CircuitOM._recreate_db_labels
         Internal._recreate_db_labels()
     End Sub
-    Public Sub _update_shape_to_vdgroup()
+    Public Sub _update_shape_to_vdgroup() Implements Primitives.CircuitOM._update_shape_to_vdgroup
         If Group IsNot Nothing Then
             Group._update_shape_to_vdgroup(Me)
         End If
     End Sub
-    Public Overridable Sub _notify_vdgroups()
+    Public Overridable Sub _notify_vdgroups() Implements Primitives.CircuitOM._notify_vdgroups
         _update_shape_to_vdgroup()
     End Sub
-    Public Sub ChangeContactDeviceLabelOrientationAt(ByVal _u As UInt32)
+    Public Sub ChangeContactDeviceLabelOrientationAt(ByVal _u As UInt32) Implements Primitives.CircuitOM.ChangeContactDeviceLabelOrientationAt
 
         _check_undo()
 
         Internal._change_contact_device_label_orientation_at(_u)
 
     End Sub
-    Public Sub MoveContactDeviceLabelAt(ByVal _u As UInt32, ByVal _cursor_pos As gPoint)
+    Public Sub MoveContactDeviceLabelAt(ByVal _u As UInt32, ByVal _cursor_pos As gPoint) Implements Primitives.CircuitOM.MoveContactDeviceLabelAt
 
         _check_undo()
 
         Internal._move_contact_device_label_at(_u, _cursor_pos)
 
     End Sub
-    Public Function _has_any_device_out_of_orientation()
+    Public Function _has_any_device_out_of_orientation() Implements Primitives.CircuitOM._has_any_device_out_of_orientation
         Return Internal._has_any_device_out_of_orientation
     End Function
     ''' <summary>
     ''' The root container is told of a project conversion before any device is reoriented. Returns
     ''' whether anything was out of orientation.
     ''' </summary>
-    Public Function _put_devices_into_orientation()
+    Public Function _put_devices_into_orientation() Implements Primitives.CircuitOM._put_devices_into_orientation
 
 
         Dim _go_ahead As Boolean = _has_any_device_out_of_orientation()

@@ -127,7 +127,7 @@ Namespace Elements
     ''' <summary>
     ''' Returns Nothing when there is no graphic.
     ''' </summary>
-    Public Overridable Property Layer(Optional _post_op As Boolean = False) As MiviTro.Professional.vdPrimaries.vdLayer Implements BaseOM.Layer
+    Public Overridable Property Layer(Optional _post_op As Boolean = False) As MiviTro.Professional.vdPrimaries.vdLayer Implements BaseOM.Layer, Primitives.BaseOM.Layer
         Get
             If Graphic IsNot Nothing Then
                 If Graphic.Layer Is Nothing Then
@@ -551,7 +551,7 @@ Namespace Elements
         Return False
     End Function
 
-    Protected Function _add_undo_item(_item As IUndoRedo)
+    Protected Function _add_undo_item(_item As IUndoRedo) Implements Primitives.BaseOM._add_undo_item
         ' The tree view is told this element needs undo before the item is added. This relies on
         ' _obtain_tree_view returning a tree view.
         _obtain_tree_view()._RaiseNeedsUndoObject(Me)

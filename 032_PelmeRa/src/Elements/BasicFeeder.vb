@@ -12,7 +12,7 @@ Namespace Elements
     ''' group, then calls the internal arrangement, then redraws with Update. Tree-node events and
     ''' graphic events are forwarded to listeners on this feeder.
     ''' </summary>
-    <Serializable()> Public Class BasicFeeder(Of TypeGraphic As {New, BaseShape, Manager},
+    <Serializable()> Partial Public Class BasicFeeder(Of TypeGraphic As {New, BaseShape, Manager},
                                                  TypeGraphicConductor As {New, BaseShape, PolyOM})
         Inherits BasicCircuit(Of TypeGraphic, TypeGraphicConductor)
         Implements FeederOM
@@ -21,21 +21,11 @@ Namespace Elements
 #Region "Feeder properties"
 
 
-        Private _no_initial_layout As Boolean
-        Private _conductor_hidden As Boolean
-
 
 #End Region
 
 #Region "Initialization"
 
-        ''' <summary>
-        ''' Called after deserialization so the feeder forwards its tree node's events again.
-        ''' Without it, a loaded feeder raises none of the Node events.
-        ''' </summary>
-        <OnDeserialized()> Public Sub _on_deserialized_callback(ByVal context As StreamingContext)
-            _connect_treenode_handlers()
-        End Sub
 
         Public Sub New()
             MyBase.New()
@@ -59,7 +49,7 @@ Namespace Elements
 
 #Region "Layer"
 
-        Public Overrides Property Layer(Optional ByVal _post_op As Boolean = False) As MiviTro.Professional.vdPrimaries.vdLayer Implements elementom.layer
+        Public Overrides Property Layer(Optional ByVal _post_op As Boolean = False) As MiviTro.Professional.vdPrimaries.vdLayer Implements elementom.layer, Primitives.BaseOM.Layer
             Get
                 Return MyBase.Layer(_post_op)
             End Get
@@ -72,9 +62,6 @@ Namespace Elements
 
 #Region "Common Properties"
 
-        Public Overrides Sub _presentation_mode_mirror_post_op(ByVal _original As CircuitOM)
-            MyBase._presentation_mode_mirror_post_op(_original)
-        End Sub
 
         Public Property NoInitialLayout As Boolean Implements Primitives.FeederOM.NoInitialLayout
             Get
@@ -89,40 +76,15 @@ Namespace Elements
             End Set
         End Property
 
-        Public Overrides Sub _mirror(ByVal copy As ComparableBaseOM)
-            MyBase._mirror(copy)
-            ' The implicit conversion throws if the copy is not this same generic feeder type.
-            Dim _copy As BasicFeeder(Of TypeGraphic, TypeGraphicConductor) = copy
-            ' Only the conductor-hidden flag is taken from the copy here. Everything else comes
-            ' from the base mirror above.
-            Me._conductor_hidden = _copy._conductor_hidden
-        End Sub
-
         Public Overrides Function clone() As ExposedOM Implements ElementOM.clone
             Return New BasicFeeder(Of TypeGraphic, TypeGraphicConductor)(Me)
         End Function
 
-        Public Function _exact_copy() As FeederOM Implements ElementOM._exact_copy
-            Return _get_copy(Me)
-        End Function
-
-        Public Overrides Sub _add_to_layers_dictionary(ByVal _root_container As RootContainer, ByVal _layer As MiviTro.Professional.vdPrimaries.vdLayer) Implements ElementOM._add_to_layers_dictionary
+        Public Overrides Sub _add_to_layers_dictionary(ByVal _root_container As RootContainer, ByVal _layer As MiviTro.Professional.vdPrimaries.vdLayer) Implements ElementOM._add_to_layers_dictionary, Primitives.CircuitOM._add_to_layers_dictionary
             ' Layers are registered on the owning circuit, so Group must be a CircuitOM when this
             ' runs.
             CType(Group, CircuitOM)._add_to_layers_dictionary(_root_container, _layer)
         End Sub
-
-        ''' <summary>
-        ''' The feeder sits two levels below the layout: its parent layout is the group of its
-        ''' circuit.
-        ''' </summary>
-        Protected Overrides Function _retrieve_parent() As LayoutOM
-            Return CType(_group, CircuitOM).Group
-        End Function
-
-        Protected Overrides Function _retrieve_circuit() As CircuitOM
-            Return CType(_group, CircuitOM)
-        End Function
 
         ''' <summary>
         ''' The same five events must be detached in _disconnect_treenode_handlers_internal.
@@ -151,325 +113,34 @@ Namespace Elements
             End If
         End Sub
 
-        ''' <summary>
-        ''' Does nothing when the phase did not change, or while the root container has phase
-        ''' changes disabled. Undo is recorded before the internal phase is rewritten.
-        ''' </summary>
-        Public Overrides Sub ChangeOfPhaseHandler(ByVal _old_phase As ElectricalOMCommon.Elements.Phase)
-            If Phase <> _old_phase Then
-                If _obtain_root_container()._disable_change_of_phase Then Exit Sub
-                _check_undo()
-                Internal._change_phase(element._string_from_phase(Phase))
-            End If
-        End Sub
-
-        Public Sub _connect_handlers() Implements ElementOM._connect_handlers
+        Public Sub _connect_handlers() Implements ElementOM._connect_handlers, Primitives.FeederOM._connect_handlers
             _connect_graphics_handlers()
             _connect_treenode_handlers()
-        End Sub
-
-        Public Sub ApplyOrientation()
-            ' Orientation changes only the ECS matrix, so the lighter matrix undo record is taken
-            ' instead of a full one.
-            _check_undo_ecs_matrix()
-            Internal._apply_orientation()
-        End Sub
-
-        Public Sub LayoutDependentFigure(ByVal _r As Layouts.Algo.Relative)
-            _check_undo_ecs_matrix()
-            ' The origin is saved and put back so that laying out the dependent figure never moves
-            ' the feeder itself.
-            Dim pos As New gPoint(Origin)
-            Internal._layout_dependents_figure(_r)
-            Origin = pos
-        End Sub
-
-        Public Sub LayoutDependentDevices(Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal._layout_dependents_devices(side)
-        End Sub
-
-        Public Sub LayoutDependentDevices(ByVal idx As UShort, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal._layout_dependents_devices(idx, side)
-        End Sub
-
-
-        Public Sub Page(ByVal db As element, ByVal idx As UInt32, ByVal incomer As Conductor, ByVal description As String, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            ' Restoring first means paging always starts from an unpaged branch, even when this
-            ' index was already paged or collapsed.
-            Internal._restore(idx, side)
-            Internal._page(db, idx, incomer, description, side)
-        End Sub
-
-        Public Sub Restore(ByVal idx As UInt32, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal._restore(idx, side)
-        End Sub
-
-        Public Sub Collapse(ByVal idx As UInt32, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal._collapse(idx, side)
-        End Sub
-
-        Public Sub Expand(ByVal idx As UInt32, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal._expand(idx, side)
-        End Sub
-
-        Public Function Way(ByVal u As UInt16, Optional ByVal side As FeederSide = FeederSide.One) As gPoint Implements elementom.Way
-            Return Graphic.Way(u, side)
-        End Function
-
-        ''' <summary>
-        ''' Contact-device edits take no side argument and always act on the feeder's contact list.
-        ''' </summary>
-        Public Sub InstallContactDeviceFromGroup(ByVal device As Device)
-            _check_undo()
-            Internal._install_contact_device_on_end(device)
-            Update()
-        End Sub
-
-        Public Sub InstallContactDeviceAtFromGroup(ByVal device As Device, ByVal lindex As UInt32)
-            _check_undo()
-            Internal.install_contact_device_at(device, lindex)
-            Update()
-        End Sub
-
-        Public Sub RemoveContactDeviceAtFromGroup(ByVal lindex As UInt32)
-            _check_undo()
-            Internal.remove_contact_device_at(lindex)
-            Update()
-        End Sub
-
-        ''' <summary>
-        ''' All install and remove methods below follow the same order: undo record, internal
-        ''' change, then Update so the drawing shows the new device.
-        ''' </summary>
-        Public Sub InstallDevice(ByVal device As Device, ByVal index As UInteger, Optional ByVal side As FeederSide = FeederSide.One) Implements elementom.InstallDevice
-            _check_undo()
-            Internal.install_device(device, index, side)
-            Update()
-        End Sub
-
-        Public Sub InstallExternalDevice(ByVal device As Device, ByVal index As UInteger, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal.install_external_device(device, index, side)
-            Update()
-        End Sub
-
-        Public Sub InstallCPD(ByVal device As Device, ByVal index As UInteger, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal.install_cpd(device, index, side)
-            Update()
-        End Sub
-
-        Public Sub InstallRCD(ByVal device As Device, ByVal index As UInteger, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal.install_rcd(device, index, side)
-            Update()
         End Sub
 
         ''' <summary>
         ''' Unlike the other installers, the GEMC reader takes a signed Integer index, so a negative
         ''' value is passed on unchanged.
         ''' </summary>
-        Public Sub InstallGEMCReader(ByVal device As Device, ByVal index As Integer, Optional ByVal side As FeederSide = FeederSide.One)
+        Public Sub InstallGEMCReader(ByVal device As Device, ByVal index As Integer, Optional ByVal side As FeederSide = FeederSide.One) Implements Primitives.FeederOM.InstallGEMCReader
             _check_undo()
             Internal.install_gemcreader(device, index, side)
             Update()
         End Sub
 
-        Public Sub InstallDeviceAt(ByVal device As Device, ByVal index As UInteger, ByVal lindex As UInteger, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal.install_device_at(device, index, lindex, side)
-            Update()
-        End Sub
-
-        Public Sub InstallExternalDeviceAt(ByVal device As Device, ByVal index As UInteger, ByVal lindex As UInteger, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal.install_external_device_at(device, index, lindex, side)
-            Update()
-        End Sub
-
-        Public Sub RemoveDeviceAt(ByVal index As UInt32, ByVal lindex As UInt32, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal.remove_device_at(index, lindex, side)
-            Update()
-        End Sub
-
-        ''' <summary>
-        ''' lindex and _label_properties are ByRef. The caller gets back the slot and label settings
-        ''' of the removed device, for example to reinstall a replacement in the same place.
-        ''' </summary>
-        Public Sub RemoveCPD(ByVal index As UInt32, ByRef lindex As Object, Optional ByVal side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
-            _check_undo()
-            Internal._remove_cpd(index, lindex, side, _label_properties)
-            ' For a supply node, emptying module 0 puts an empty device back at the power-source
-            ' origin. TreeNode.Tag is late-bound here.
-            If index = 0 AndAlso TypeOf TreeNode Is supply Then
-                TreeNode.Tag.Internal.InstallEmptyDeviceAtPoweSourceOrigin(index, side)
-            End If
-            Update()
-        End Sub
-
-        Public Sub RemoveRCD(ByVal index As UInt32, ByRef lindex As Object, Optional ByVal side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
-            _check_undo()
-            Internal._remove_rcd(index, lindex, side, _label_properties)
-            Update()
-        End Sub
-
-        Public Sub RemoveGEMCReader(ByVal index As Integer, ByRef lindex As Object, Optional ByVal side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
+        Public Sub RemoveGEMCReader(ByVal index As Integer, ByRef lindex As Object, Optional ByVal side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing) Implements Primitives.FeederOM.RemoveGEMCReader
             _check_undo()
             Internal._remove_gemcreader(index, lindex, side, _label_properties)
             Update()
         End Sub
 
-        Public Sub RemoveExternalDeviceAt(ByVal index As UInt32, ByVal lindex As UInt32, Optional ByVal side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal.remove_external_device_at(index, lindex, side)
-            ' Same supply rule as in RemoveCPD: module 0 of a supply receives an empty device
-            ' after the removal.
-            If index = 0 AndAlso TypeOf TreeNode Is supply Then
-                TreeNode.Tag.Internal.InstallEmptyDeviceAtPoweSourceOrigin(index, side)
-            End If
-            Update()
-        End Sub
-
-        Public Sub ChangeDeviceLabelOrientationAt(ByVal _module As UInt32, ByVal _lindex As UInt32, Optional ByVal _side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal._change_device_label_orientation_at(_module, _lindex, _side)
-        End Sub
-
-        Public Sub ChangeExternalDeviceLabelOrientationAt(ByVal _module As UInt32, ByVal _lindex As UInt32, Optional ByVal _side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal._change_external_device_label_orientation_at(_module, _lindex, _side)
-        End Sub
-
-        Public Sub MoveDeviceLabelAt(ByVal _module As UInt32, ByVal _lindex As UInt32, ByVal _cursor_pos As gPoint, Optional ByVal _side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal._move_device_label_at(_module, _lindex, _cursor_pos, _side)
-        End Sub
-
-        Public Sub MoveExternalDeviceLabelAt(ByVal _module As UInt32, ByVal _lindex As UInt32, ByVal _cursor_pos As gPoint, Optional ByVal _side As FeederSide = FeederSide.One)
-            _check_undo()
-            Internal._move_external_device_label_at(_module, _lindex, _cursor_pos, _side)
-        End Sub
-
-        Public Overrides Sub CableSymbolization(Optional ByVal redraw As Boolean = True, Optional ByVal for_refresh As Boolean = False) Implements elementom.CableSymbolization
+        Public Overrides Sub CableSymbolization(Optional ByVal redraw As Boolean = True, Optional ByVal for_refresh As Boolean = False) Implements elementom.CableSymbolization, Primitives.CircuitOM.CableSymbolization
             _check_undo()
             ' Symbolization is done by the owning circuit, always with redraw on and refresh off,
             ' whatever arguments are passed here. Without a group nothing is drawn.
             If Group IsNot Nothing Then
                 CType(Group, CircuitOM).CableSymbolization(True, False)
             End If
-        End Sub
-
-        Public Sub IncomerSCHandler()
-            ' Does nothing while the group is being copied. Multi-source feeders hand the whole
-            ' job to the switchboard and return.
-            If Group.Copying Then Exit Sub
-            If TypeOf Internal Is Primitives.MultiSource Then
-                CType(Group, SwitchBoardOM).IncomerSCHandler()
-                Exit Sub
-            End If
-            ' TreeNode must be a DistributionBoard here, or the implicit conversion throws.
-            Dim w As DistributionBoard = TreeNode
-            ' Stays Nothing unless the removal below found an existing device. In that case it
-            ' holds its contact index, so the rebuilt device returns to the same slot.
-            Dim index = Nothing
-            Dim _label_properties As LabelProperties = Nothing
-            _check_undo()
-            Internal._remove_incomer_cpd(index, _label_properties)
-            If w.useIncomerSC Then
-                Dim _dev As CPD = New IncomerCPD(w.DeviceInIncomerSC.SymbolName, w.IncomerDescriptionSC)
-                w._tmp_device_symbol_for_propery = _dev
-                ' Label settings taken from the removed device are applied to the new one, so a
-                ' moved or turned label survives the rebuild. When no device existed they stay
-                ' Nothing.
-                _dev._apply_properties_label_one(_label_properties)
-                If index Is Nothing Then
-                    Internal.install_incomer_cpd(_dev)
-                Else
-                    ' Object to UInteger conversion: a negative index would throw here.
-                    Dim idx As UInteger = index
-                    Internal.install_contact_device_at(_dev, idx)
-                End If
-            End If
-            ' Repositioning runs whether or not a device was installed, so removing a device
-            ' closes the gap it left.
-            Internal._reposition_contact_devices()
-            Update()
-            _handle_db_label_adjustments()
-            ' The group post-op runs last, after labels are recreated, and is skipped without a
-            ' group.
-            If Group IsNot Nothing Then Group._incomer_devices_post_op()
-        End Sub
-
-        Public Sub IncomerEarthHandler()
-            If Group.Copying Then Exit Sub
-            If TypeOf Internal Is Primitives.MultiSource Then
-                CType(Group, SwitchBoardOM).IncomerEarthHandler()
-                Exit Sub
-            End If
-            Dim w As DistributionBoard = TreeNode
-            Dim index = Nothing
-            Dim _label_properties As LabelProperties = Nothing
-            _check_undo()
-            Internal._remove_incomer_rcd(index, _label_properties)
-            If w.useIncomerEarth Then
-                Dim _dev As RCD = New IncomerRCD(w.DeviceInIncomerRCD.SymbolName, w.IncomerDescriptionEARTH)
-                w._tmp_device_symbol_for_propery = _dev
-                _dev._apply_properties_label_one(_label_properties)
-                If index Is Nothing Then
-                    Internal.install_incomer_rcd(_dev)
-                Else
-                    Dim idx As UInteger = index
-                    Internal.install_contact_device_at(_dev, idx)
-                End If
-            End If
-            Internal._reposition_contact_devices()
-            Update()
-            _handle_db_label_adjustments()
-            If Group IsNot Nothing Then Group._incomer_devices_post_op()
-        End Sub
-
-        Public Sub IncomerIsolatorHandler()
-            If Group.Copying Then Exit Sub
-            If TypeOf Internal Is Primitives.MultiSource Then
-                CType(Group, SwitchBoardOM).IncomerIsolatorHandler()
-                Exit Sub
-            End If
-            ' Declared Object because the node may be a plain element rather than a
-            ' DistributionBoard. A floating element gets an empty incomer device instead of an
-            ' isolator.
-            Dim w As Object = TreeNode
-            Dim index = Nothing
-            Dim _label_properties As LabelProperties = Nothing
-            _check_undo()
-            Internal._remove_incomer_isolator(index, _label_properties)
-            If TypeOf w Is DistributionBoard AndAlso CType(w, DistributionBoard).use_isolating_switch Then
-                ' The symbol name comes from the default-symbol table for this code.
-                Dim dev_name = DefaultSymbols.GetDefaultSymbolName(CStr(100000011))
-                Dim _dev As Isolator
-                Dim _descr = CType(w, DistributionBoard).IncomerDescriptionIsolator
-                _dev = New IncomerIsolator(dev_name, _descr)
-                w._tmp_device_symbol_for_propery = _dev
-                _dev._apply_properties_label_one(_label_properties)
-                If index Is Nothing Then
-                    Internal.install_incomer_isolator(_dev)
-                Else
-                    Dim idx As UInteger = index
-                    Internal.install_contact_device_at(_dev, idx)
-                End If
-            ElseIf TypeOf w Is element AndAlso CType(w, element).Floating Then
-                Internal.install_incomer_empty_device()
-            End If
-            Internal._reposition_contact_devices()
-            Update()
-            _handle_db_label_adjustments()
-            If Group IsNot Nothing Then Group._incomer_devices_post_op()
         End Sub
 
         Public Sub IncomerSPDHandler()
@@ -558,63 +229,7 @@ Namespace Elements
             If Group IsNot Nothing Then Group._incomer_devices_post_op()
         End Sub
 
-        ''' <summary>
-        ''' Labels are recreated only when a root container is found. A detached feeder skips this.
-        ''' </summary>
-        Protected Overridable Sub _handle_db_label_adjustments()
-            Dim _root_container = _obtain_root_container()
-            If _root_container IsNot Nothing Then _root_container._recreate_db_labels_if_necessary(Group)
-        End Sub
-
-        Public Sub InstallSpecialDeviceOne(ByVal _device As Device, ByVal _lindex As Object, ByVal _label_properties As LabelProperties)
-            Internal._install_special_device_one(_device, _lindex, _label_properties)
-        End Sub
-
-        Public Sub RemoveSpecialDeviceOne(ByRef _lindex As Object, ByRef _label_properties As LabelProperties)
-            Internal._remove_special_device_one(_lindex, _label_properties)
-        End Sub
-
-        Public Sub InstallSpecialDeviceTwo(ByVal _device As Device, ByVal _lindex As Object, ByVal _label_properties As LabelProperties)
-            Internal._install_special_device_two(_device, _lindex, _label_properties)
-        End Sub
-
-        Public Sub RemoveSpecialDeviceTwo(ByRef _lindex As Object, ByRef _label_properties As LabelProperties)
-            Internal._remove_special_device_two(_lindex, _label_properties)
-        End Sub
-
-        Public Sub InstallSpecialDeviceThree(ByVal _device As Device, ByVal _lindex As Object, ByVal _label_properties As LabelProperties)
-            Internal._install_special_device_three(_device, _lindex, _label_properties)
-        End Sub
-
-        Public Sub RemoveSpecialDeviceThree(ByRef _lindex As Object, ByRef _label_properties As LabelProperties)
-            Internal._remove_special_device_three(_lindex, _label_properties)
-        End Sub
-
-        Public Sub InstallSpecialDeviceFour(ByVal _device As Device, ByVal _lindex As Object, ByVal _label_properties As LabelProperties)
-            Internal._install_special_device_four(_device, _lindex, _label_properties)
-        End Sub
-
-        Public Sub RemoveSpecialDeviceFour(ByRef _lindex As Object, ByRef _label_properties As LabelProperties)
-            Internal._remove_special_device_four(_lindex, _label_properties)
-        End Sub
-
-        Public Sub HandleSpecialDeviceOne()
-            _group._handle_special_device_one()
-        End Sub
-
-        Public Sub HandleSpecialDeviceTwo()
-            _group._handle_special_device_two()
-        End Sub
-
-        Public Sub HandleSpecialDeviceThree()
-            _group._handle_special_device_three()
-        End Sub
-
-        Public Sub HandleSpecialDeviceFour()
-            _group._handle_special_device_four()
-        End Sub
-
-        Public Overrides Sub CPDHandler()
+        Public Overrides Sub CPDHandler() Implements FeederOM.CPDHandler
             ' Both the group and the coordinates must be set. The load-end handler also runs only
             ' when the tree node is a circuit.
             If _group IsNot Nothing And Me.coord IsNot Nothing Then
@@ -677,12 +292,6 @@ Namespace Elements
             End If
         End Sub
 
-        Public Sub HideConductor()
-        End Sub
-
-        Public Sub ShowConductor()
-        End Sub
-
         Public Sub InstallIncomerConductor() Implements SwitchBoardElementOM.InstallIncomerConductor
             _check_undo()
             Internal.install_conductor(CableSymbolizationString())
@@ -693,16 +302,6 @@ Namespace Elements
             Dim _lindex As UInteger
             Internal._remove_conductor(_lindex)
         End Sub
-
-        ''' <summary>
-        ''' The inverse of _conductor_hidden, which only ShowIncomerConductor, HideIncomerConductor,
-        ''' the copy constructors and _mirror change.
-        ''' </summary>
-        Public ReadOnly Property ConductorShown As Boolean
-            Get
-                Return Not _conductor_hidden
-            End Get
-        End Property
 
         Public Sub ShowIncomerConductor()
             _check_undo()
@@ -716,62 +315,6 @@ Namespace Elements
             _check_undo()
             RemoveIncomerConductor()
             _conductor_hidden = True
-        End Sub
-
-        ''' <summary>
-        ''' Per-supply version for multi-source feeders. index selects the supply. When a switch,
-        ''' closed or open, is found on that supply, the device goes on side Two right after it. For
-        ''' example, a switch at 3 puts the device at 4. Otherwise the default incomer position is
-        ''' used.
-        ''' </summary>
-        Public Sub IncomerSCHandler(ByVal node As element, ByVal index As UInt32)
-            If Group.Copying Then Exit Sub
-            Dim _lindex = Nothing
-            Dim _label_properties As LabelProperties = Nothing
-            _check_undo()
-            ' The removal may fill _lindex with the old slot. A found switch then takes precedence
-            ' over it.
-            Internal._remove_incomer_cpd(index, _lindex, _label_properties)
-            Dim _possible_index As Object = Nothing
-            If (Internal._find_switch_closed(index, _possible_index) OrElse Internal._find_switch_opened(index, _possible_index)) AndAlso _possible_index IsNot Nothing Then
-                _lindex = _possible_index + 1
-            End If
-            If TypeOf node Is DistributionBoard AndAlso CType(node, DistributionBoard).useIncomerSC Then
-                Dim _dev As CPD = New IncomerCPD(CType(node, DistributionBoard).DeviceInIncomerSC.SymbolName, CType(node, DistributionBoard).IncomerDescriptionSC)
-                node._tmp_device_symbol_for_propery = _dev
-                _dev._apply_properties_label_one(_label_properties)
-                If _lindex Is Nothing Then
-                    Internal.install_incomer_cpd(_dev, index)
-                Else
-                    Dim idx As UInteger = _lindex
-                    Internal.install_external_device_at(_dev, index, idx, FeederSide.Two)
-                End If
-            End If
-            _handle_db_label_adjustments()
-        End Sub
-
-        Public Sub IncomerEarthHandler(ByVal node As element, ByVal index As UInt32)
-            If Group.Copying Then Exit Sub
-            Dim _lindex = Nothing
-            Dim _label_properties As LabelProperties = Nothing
-            _check_undo()
-            Internal._remove_incomer_rcd(index, _lindex, _label_properties)
-            Dim _possible_index As Object = Nothing
-            If (Internal._find_switch_closed(index, _possible_index) OrElse Internal._find_switch_opened(index, _possible_index)) AndAlso _possible_index IsNot Nothing Then
-                _lindex = _possible_index + 1
-            End If
-            If TypeOf node Is DistributionBoard AndAlso CType(node, DistributionBoard).useIncomerEarth Then
-                Dim _dev As RCD = New IncomerRCD(CType(node, DistributionBoard).DeviceInIncomerRCD.SymbolName, CType(node, DistributionBoard).IncomerDescriptionEARTH)
-                node._tmp_device_symbol_for_propery = _dev
-                _dev._apply_properties_label_one(_label_properties)
-                If _lindex Is Nothing Then
-                    Internal.install_incomer_rcd(_dev, index)
-                Else
-                    Dim idx As UInteger = _lindex
-                    Internal.install_external_device_at(_dev, index, idx, FeederSide.Two)
-                End If
-            End If
-            _handle_db_label_adjustments()
         End Sub
 
         Public Sub IncomerSPDHandler(ByVal node As element, ByVal index As UInt32)
@@ -798,33 +341,6 @@ Namespace Elements
                 _dev._apply_properties_label_one(_label_properties)
                 If _lindex Is Nothing Then
                     Internal.install_incomer_spd(_dev, index, node.SPDSettings.Position)
-                ElseIf _lindex IsNot Nothing AndAlso CInt(_lindex) >= 0 Then
-                    Dim idx As UInteger = _lindex
-                    Internal.install_external_device_at(_dev, index, idx, FeederSide.Two)
-                End If
-            End If
-            _handle_db_label_adjustments()
-        End Sub
-
-        Public Sub IncomerIsolatorHandler(ByVal node As element, ByVal index As UInt32)
-            If Group.Copying Then Exit Sub
-            Dim _lindex = Nothing
-            Dim _label_properties As LabelProperties = Nothing
-            _check_undo()
-            Internal._remove_incomer_isolator(index, _lindex, _label_properties)
-            Dim _possible_index As Object = Nothing
-            If (Internal._find_switch_closed(index, _possible_index) OrElse Internal._find_switch_opened(index, _possible_index)) AndAlso _possible_index IsNot Nothing Then
-                _lindex = _possible_index + 1
-            End If
-            If TypeOf node Is DistributionBoard AndAlso CType(node, DistributionBoard).use_isolating_switch Then
-                Dim dev_name = DefaultSymbols.GetDefaultSymbolName(CStr(100000011))
-                Dim _dev As Isolator
-                Dim _descr = CType(node, DistributionBoard).IncomerDescriptionIsolator
-                _dev = New IncomerIsolator(dev_name, _descr)
-                node._tmp_device_symbol_for_propery = _dev
-                _dev._apply_properties_label_one(_label_properties)
-                If _lindex Is Nothing Then
-                    Internal.install_incomer_isolator(_dev, index)
                 ElseIf _lindex IsNot Nothing AndAlso CInt(_lindex) >= 0 Then
                     Dim idx As UInteger = _lindex
                     Internal.install_external_device_at(_dev, index, idx, FeederSide.Two)
@@ -867,59 +383,15 @@ Namespace Elements
             _handle_db_label_adjustments()
         End Sub
 
-        Public Overrides Function _layer_ok() As Boolean
-            ' A feeder without a group always counts as being on a valid layer.
-            If Group IsNot Nothing Then Return _group._layer_ok() Else Return True
-        End Function
+        Public Event NodeAdded(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeAdded, Primitives.FeederOM.NodeAdded
 
-        ''' <summary>
-        ''' Private and Shadows, and exposed only through FeederOM.Repositioned. It is raised from
-        ''' _repositioned with the UInt32 index narrowed to Integer. With integer overflow checks
-        ''' on, as by default, values above Integer.MaxValue throw.
-        ''' </summary>
-        Private Shadows Event repositioned(ByVal who As LinearArrangement,
-                                           ByVal feeder As DeviceManager,
-                                           ByVal idx As Integer,
-                                           ByVal side As FeederSide) Implements FeederOM.Repositioned
+        Public Event NodeRemoved(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeRemoved, Primitives.FeederOM.NodeRemoved
 
-        ''' <summary>
-        ''' The tag of a feeder is its owning circuit, not the tree node.
-        ''' </summary>
-        Public Overrides ReadOnly Property Tag As CircuitOM Implements FeederOM.Tag
-            Get
-                Return _group
-            End Get
-        End Property
+        Public Event NodeRemovedNoDisposal(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeRemovedNoDisposal, Primitives.FeederOM.NodeRemovedNoDisposal
 
-        Public Event NodeAdded(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeAdded
-
-        Public Event NodeRemoved(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeRemoved
-
-        Public Event NodeRemovedNoDisposal(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeRemovedNoDisposal
-
-        Public Event NodeInserted(ByVal idx As Integer, ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeInserted
+        Public Event NodeInserted(ByVal idx As Integer, ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeInserted, Primitives.FeederOM.NodeInserted
 
         Public Event NodeRemovedAt(ByVal idx As Integer) Implements FeederOM.NodeRemovedAt
-
-        ''' <summary>
-        ''' The Raise methods only re-raise tree-node events under this feeder. They are attached in
-        ''' _connect_treenode_handlers_internal.
-        ''' </summary>
-        Public Sub RaiseNodeAdded(ByVal node As TreeNode)
-            RaiseEvent NodeAdded(node)
-        End Sub
-
-        Public Sub RaiseNodeRemoved(ByVal node As TreeNode)
-            RaiseEvent NodeRemoved(node)
-        End Sub
-
-        Public Sub RaiseNodeRemovedNoDisposal(ByVal node As TreeNode)
-            RaiseEvent NodeRemovedNoDisposal(node)
-        End Sub
-
-        Public Sub RaiseNodeInserted(ByVal idx As Integer, ByVal node As TreeNode)
-            RaiseEvent NodeInserted(idx, node)
-        End Sub
 
         Public Sub RaiseNodeRemovedAt(ByVal idx As Integer)
             RaiseEvent NodeRemovedAt(idx)
@@ -929,21 +401,6 @@ Namespace Elements
 
 #Region "Graphics"
 
-        ''' <summary>
-        ''' Must detach exactly the three handlers attached in _connect_graphics_handlers_internal,
-        ''' so the two lists stay in step.
-        ''' </summary>
-        Public Sub _disconnect_graphics_handlers_internal(ByVal _graphic As DeviceManager)
-            RemoveHandler _graphic._Clicked, AddressOf _Clicked
-            RemoveHandler _graphic._Hovered, AddressOf _Hovered
-            RemoveHandler _graphic.repositioned, AddressOf _repositioned
-        End Sub
-
-        Public Sub _connect_graphics_handlers_internal(ByVal _graphic As DeviceManager)
-            AddHandler _graphic._Clicked, AddressOf _Clicked
-            AddHandler _graphic._Hovered, AddressOf _Hovered
-            AddHandler _graphic.repositioned, AddressOf _repositioned
-        End Sub
 
         Public Overrides Sub _disconnect_graphics_handlers()
             _disconnect_graphics_handlers_internal(_graphic)
@@ -951,20 +408,6 @@ Namespace Elements
 
         Public Overrides Sub _connect_graphics_handlers()
             _connect_graphics_handlers_internal(_graphic)
-        End Sub
-
-        Public Sub _Clicked(ByVal _click As [Click], ByVal _grip_selection As Object(), ByVal shape As BaseShape)
-            ' Clicks and hovers on the graphic are routed to the root container with this feeder
-            ' as the source. A feeder outside a root container would fail here.
-            _obtain_root_container().Click_Hndler_From_Circuit(Me, _click, _grip_selection, False)
-        End Sub
-
-        Public Sub _Hovered(ByVal _grip_selection As Object(), ByVal shape As BaseShape)
-            _obtain_root_container().Move_Hndler_From_Circuit(Me, _grip_selection)
-        End Sub
-
-        Public Sub _repositioned(ByVal who As LinearArrangement, ByVal feeder As DeviceManager, ByVal idx As UInt32, ByVal side As FeederSide)
-            RaiseEvent repositioned(who, feeder, idx, side)
         End Sub
 
 #End Region
@@ -980,33 +423,17 @@ Namespace Elements
         End Sub
 
         ''' <summary>
-        ''' Undo recording belongs to the group. A feeder without a group records nothing, so its
-        ''' edits cannot be undone.
-        ''' </summary>
-        Public Overrides Sub _check_undo()
-            If Group IsNot Nothing Then Group._check_undo()
-        End Sub
-
-        Public Overrides Sub _check_undo_ecs_matrix()
-            If Group IsNot Nothing Then Group._check_undo_ecs_matrix()
-        End Sub
-
-        Public Overrides Sub _check_undo_layer()
-            If Group IsNot Nothing Then Group._check_undo_layer()
-        End Sub
-
-        ''' <summary>
         ''' Conductor undo actions are kept on the owning circuit. Without a group they are dropped.
         ''' </summary>
-        Public Overridable Sub _add_conductor_replace_undo_action(ByVal _conductor As ConductorOM)
+        Public Overridable Sub _add_conductor_replace_undo_action(ByVal _conductor As ConductorOM) Implements Primitives.CircuitOM._add_conductor_replace_undo_action
             If Group IsNot Nothing Then CType(Group, CircuitOM)._add_conductor_replace_undo_action(_conductor)
         End Sub
 
-        Public Overridable Sub _add_conductor_ecs_undo_action(ByVal _conductor As ConductorOM)
+        Public Overridable Sub _add_conductor_ecs_undo_action(ByVal _conductor As ConductorOM) Implements Primitives.CircuitOM._add_conductor_ecs_undo_action
             If Group IsNot Nothing Then CType(Group, CircuitOM)._add_conductor_ecs_undo_action(_conductor)
         End Sub
 
-        Public Overridable Sub _add_conductor_layer_undo_action(ByVal _conductor As ConductorOM)
+        Public Overridable Sub _add_conductor_layer_undo_action(ByVal _conductor As ConductorOM) Implements Primitives.CircuitOM._add_conductor_layer_undo_action
             If Group IsNot Nothing Then CType(Group, CircuitOM)._add_conductor_layer_undo_action(_conductor)
         End Sub
 

@@ -8,7 +8,7 @@ Namespace Elements
     ''' forwards to BasicFeeder.
     ''' </summary>
     <Serializable>
-    Public Class Feeder
+    Partial Public Class Feeder
         Inherits BasicFeeder(Of MixedFeeder, VDFTypes.PolyLine)
 
         Public Sub New()
@@ -24,13 +24,6 @@ Namespace Elements
             MyBase.New(cp, _initialization_method)
 
         End Sub
-        ''' <summary>
-        ''' Builds the concrete subclass so the clone keeps its feeder kind. It uses the
-        ''' one-argument copy constructor, with no InitializationMethod.
-        ''' </summary>
-        Public Overrides Function clone() As ExposedOM
-            Return New Feeder(Me)
-        End Function
     End Class
 
     ''' <summary>
@@ -38,7 +31,7 @@ Namespace Elements
     ''' itself.
     ''' </summary>
     <Serializable>
-    Public Class FeederPair
+    Partial Public Class FeederPair
         Inherits BasicFeeder(Of VDFTypes.FeederPair, VDFTypes.PolyLine)
 
         Public Sub New()
@@ -52,16 +45,13 @@ Namespace Elements
             MyBase.New(cp, _initialization_method)
 
         End Sub
-        Public Overrides Function clone() As ExposedOM
-            Return New FeederPair(Me)
-        End Function
     End Class
 
     ''' <summary>
     ''' Busbar trunking section feeder; its drawing type is VDFTypes.BusBarTrunkingSection.
     ''' </summary>
     <Serializable>
-    Public Class FeederSection
+    Partial Public Class FeederSection
         Inherits BasicFeeder(Of VDFTypes.BusBarTrunkingSection, VDFTypes.PolyLine)
 
 
@@ -75,14 +65,10 @@ Namespace Elements
             MyBase.New(cp, _initialization_method)
 
         End Sub
-
-        Public Overrides Function clone() As ExposedOM
-            Return New FeederSection(Me)
-        End Function
     End Class
 
     <Serializable>
-    Public Class BusBarFeeder
+    Partial Public Class BusBarFeeder
         Inherits BasicFeeder(Of VDFTypes.BusBarTrunkingSystem, VDFTypes.PolyLine)
 
         Public Sub New()
@@ -96,9 +82,6 @@ Namespace Elements
             MyBase.New(cp, _initialization_method)
 
         End Sub
-        Public Overrides Function clone() As ExposedOM
-            Return New BusBarFeeder(Me)
-        End Function
     End Class
 
     ''' <summary>
@@ -106,7 +89,7 @@ Namespace Elements
     ''' class itself.
     ''' </summary>
     <Serializable>
-    Public Class LeveledFeeder
+    Partial Public Class LeveledFeeder
         Inherits BasicFeeder(Of VDFTypes.LeveledFeeder, VDFTypes.PolyLine)
 
         Public Sub New()
@@ -120,9 +103,6 @@ Namespace Elements
             MyBase.New(cp, _initialization_method)
 
         End Sub
-        Public Overrides Function clone() As ExposedOM
-            Return New LeveledFeeder(Me)
-        End Function
 
     End Class
 

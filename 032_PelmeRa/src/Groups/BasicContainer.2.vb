@@ -4,15 +4,8 @@ Namespace Groups
     ''' <summary>
     ''' Basic Container class for Circuit classes
     ''' </summary>
-    <System.Serializable()> Partial Public MustInherit Class BasicContainer(Of T As {Class, CircuitOM})
+    Partial Public MustInherit Class BasicContainer(Of T As {Class, CircuitOM})
         Implements IEnumerable(Of T)
-
-        ''' <summary>
-        ''' Overridable so a subclass can supply its own default capacity; this base returns 2.
-        ''' </summary>
-        Protected Overridable Function _default_capacity() As UInteger
-            Return 2
-        End Function
 
         ''' <summary>
         ''' Event RasieResized
@@ -57,20 +50,6 @@ Namespace Groups
         ''' </summary>
         Protected Overridable Sub _raise_add(u As UInteger, ByVal item As T, ByVal _container As BasicContainer(Of T))
             RaiseEvent Added(u, item, _container)
-        End Sub
-
-        ''' <summary>
-        ''' Unlike the other events, LengthChanging carries no container argument.
-        ''' </summary>
-        Protected Overridable Sub _raise_length_changing(u As UInteger)
-            RaiseEvent LengthChanging(u)
-        End Sub
-
-        ''' <summary>
-        ''' Protected because the class is MustInherit, so only subclasses can construct it.
-        ''' </summary>
-        Protected Sub New()
-
         End Sub
     End Class
 End Namespace

@@ -5,6 +5,9 @@ Namespace Groups
     <Serializable>
     Partial Public MustInherit Class BasicContainer(Of T As {Class, CircuitOM})
         Implements IEnumerable(Of T)
+        ' State used across this class's files and declared in none of them.
+        Private _suppress_event As Boolean
+
 
         Protected Sub New() : End Sub
         Public Delegate Sub ResizedEventHandler(u As UInt32, _container As BasicContainer(Of T))
@@ -20,47 +23,16 @@ Namespace Groups
         Protected Overridable Function _default_capacity() As UInt32
             Return 2UI
         End Function
-        ''' <summary>
-        ''' Only resize notifications check _suppress_event; add, remove and length-changing events
-        ''' always fire.
-        ''' </summary>
-        Protected Overridable Sub _raise_resized(u As UInt32)
-            If Not _suppress_event Then
-                _raise_resized(u, Me)
-            End If
-        End Sub
-        ''' <summary>
-        ''' The container is passed in explicitly, so an override can report a different sender.
-        ''' </summary>
-        Protected Overridable Sub _raise_resized(u As UInt32, _container As BasicContainer(Of T))
-
-            RaiseEvent Resized(u, _container)
-        End Sub
         Public Delegate Sub RemovedEventHandler(u As UInt32, item As T, _container As BasicContainer(Of T))
 #Disable Warning CC0033 ' Dispose Fields
         <NonSerialized>
         Public Event Removed As RemovedEventHandler
 #Enable Warning CC0033 ' Dispose Fields
-        Protected Overridable Sub _raise_remove(u As UInt32, item As T)
-            _raise_remove(u, item, Me)
-        End Sub
-        Protected Overridable Sub _raise_remove(u As UInt32, item As T, _container As BasicContainer(Of T))
-
-            RaiseEvent Removed(u, item, _container)
-        End Sub
         Public Delegate Sub AddedEventHandler(u As UInt32, item As T, _container As BasicContainer(Of T))
 #Disable Warning CC0033 ' Dispose Fields
         <NonSerialized>
         Public Event Added As AddedEventHandler
 #Enable Warning CC0033 ' Dispose Fields
-        Protected Overridable Sub _raise_add(u As UInt32, item As T)
-            _raise_add(u, item, Me)
-        End Sub
-
-        Protected Overridable Sub _raise_add(u As UInt32, item As T, _container As BasicContainer(Of T))
-
-            RaiseEvent Added(u, item, _container)
-        End Sub
 
         ''' <summary>
         ''' Unlike the other events, this one carries no container argument.

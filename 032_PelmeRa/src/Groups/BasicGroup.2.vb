@@ -44,7 +44,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 #End Region
 #Region "Procedure"
 
-    Public Function _put_devices_into_orientation()
+    Public Function _put_devices_into_orientation() Implements Primitives.CircuitOM._put_devices_into_orientation
 
         ' The root container is notified before the devices are reoriented. The return value tells
         ' callers whether anything changed.
@@ -118,7 +118,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 
     End Function
 
-    Function _check() As Boolean
+    Function _check() As Boolean Implements Primitives.CircuitOM._check
 
         Dim _ok As Boolean
 
@@ -307,7 +307,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 
     End Sub
 
-    Public Sub _on_vdgroup_deserialized_callback(_list As ExtendedList) Implements CircuitOM._on_vdgroup_deserialized_callback
+    Public Sub _on_vdgroup_deserialized_callback(_list As ExtendedList) Implements CircuitOM._on_vdgroup_deserialized_callback, Primitives.CircuitOM._on_vdgroup_deserialized_callback
 
     End Sub
 
@@ -325,7 +325,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
     ''' Only the Guid returned by ForceLayout releases the lock. Equals on the boxed Guid compares
     ''' by value, so any other Guid, or a call with no lock held, does nothing.
     ''' </summary>
-    Public Overridable Sub DisableForceLayout(_guid As Guid) Implements CircuitOM.DisableForceLayout
+    Public Overridable Sub DisableForceLayout(_guid As Guid) Implements CircuitOM.DisableForceLayout, Primitives.GroupOM.DisableForceLayout
 
         If _force_layout_lock Is Nothing Then Return
 
@@ -339,7 +339,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
     ''' Only the first caller gets a Guid. While a lock is held, this returns Nothing (Guid.Empty),
     ''' and passing that to DisableForceLayout does not release the existing lock.
     ''' </summary>
-    Public Overridable Function ForceLayout() As Guid Implements CircuitOM.ForceLayout
+    Public Overridable Function ForceLayout() As Guid Implements CircuitOM.ForceLayout, Primitives.GroupOM.ForceLayout
 
         If _force_layout_lock Is Nothing Then
             _force_layout_lock = Guid.NewGuid()
@@ -361,14 +361,14 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
         End Set
     End Property
 
-    Public Sub _reset_ponce()
+    Public Sub _reset_ponce() Implements Primitives.GroupOM._reset_ponce
 
         _check_undo()
 
         _ponce_add = AddressOf BuildRootAddHandler
     End Sub
 
-    Public Sub _reset_ponce_non_floating()
+    Public Sub _reset_ponce_non_floating() Implements Primitives.GroupOM._reset_ponce_non_floating
 
         _check_undo()
 
@@ -398,7 +398,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 
     'This is a public command that may be used to put coords into the Page; it is possibly a recursive
     'command, i.e. it may take the coords of its children (circuits).
-    Public Sub _page_post_op() Implements CircuitOM._page_post_op
+    Public Sub _page_post_op() Implements CircuitOM._page_post_op, Primitives.GroupOM._page_post_op
 
         _add_coords_to_page()
 
@@ -406,7 +406,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 
     End Sub
 
-    Public Overridable Sub _add_coords_to_page(Optional ByRef visited As List(Of Object) = Nothing)
+    Public Overridable Sub _add_coords_to_page(Optional ByRef visited As List(Of Object) = Nothing) Implements Primitives.GroupOM._add_coords_to_page
 
         ' Callers that pass no list get a fresh one. The same list is then handed down, so each
         ' group is visited once, even if the hierarchy has cycles or shared children.
@@ -419,7 +419,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 
     End Sub
 
-    Public Overridable Sub _add_group_below_to_page(Optional ByRef visited As List(Of Object) = Nothing)
+    Public Overridable Sub _add_group_below_to_page(Optional ByRef visited As List(Of Object) = Nothing) Implements Primitives.GroupOM._add_group_below_to_page
 
         If visited Is Nothing Then visited = New List(Of Object)
         If visited.Contains(Me) Then Return
@@ -434,7 +434,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
     End Sub
 
     Public Sub _add_group_coord_below(Optional ByRef visited As List(Of Object) = Nothing) _
-        Implements CircuitOM._add_group_coord_below
+        Implements CircuitOM._add_group_coord_below, Primitives.GroupOM._add_group_coord_below
 
         If visited Is Nothing Then visited = New List(Of Object)
         If visited.Contains(Me) Then Return
@@ -470,7 +470,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 
     End Sub
 
-    Public Sub _add_group_coord_below_to_page(Optional ByRef visited As List(Of Object) = Nothing)
+    Public Sub _add_group_coord_below_to_page(Optional ByRef visited As List(Of Object) = Nothing) Implements Primitives.GroupOM._add_group_coord_below_to_page
 
         If visited Is Nothing Then visited = New List(Of Object)
         If visited.Contains(Me) Then Return
@@ -720,13 +720,6 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
         _check_undo()
         Me.Source.SetKind(source_kind)
     End Sub
-
-
-    Public Overridable ReadOnly Property IsManualMode As Boolean Implements CircuitOM.IsManualMode
-        Get
-            Return Me.Source.IsManualMode
-        End Get
-    End Property
 #End Region
 
 End Class

@@ -10,7 +10,7 @@ Namespace Groups
     Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, New})
         Implements GroupOM, CircuitOM, IEnumerable(Of gPoint), System.Runtime.Serialization.ISerializable, IUndoRedo, IUndoHistoryOwner
 
-        Public Overridable Property IsManualMode As Boolean
+        Public Overridable Property IsManualMode As Boolean Implements CircuitOM.IsManualMode
             Get
                 Return Source.IsManualMode
             End Get
@@ -24,7 +24,7 @@ Namespace Groups
             End Set
         End Property
 
-        Public Overridable Property TreeNode As ElectricalOMCommon.Tree.TreeNode
+        Public Overridable Property TreeNode As ElectricalOMCommon.Tree.TreeNode Implements Primitives.CircuitOM.TreeNode
             Get
                 Return _source.TreeNode
             End Get
@@ -36,7 +36,7 @@ Namespace Groups
             End Set
         End Property
 
-        Public Overridable Sub EnableRaiseDrawConductorAbove(ByVal _guid As Guid)
+        Public Overridable Sub EnableRaiseDrawConductorAbove(ByVal _guid As Guid) Implements Primitives.GroupOM.EnableRaiseDrawConductorAbove
             ' Only the token returned by DisableRaiseDrawConductorAbove can re-enable redraw. Any
             ' other Guid is ignored.
             If _no_raise_draw_conductor_above_lock IsNot Nothing AndAlso
@@ -45,7 +45,7 @@ Namespace Groups
             End If
         End Sub
 
-        Public Overridable Function DisableRaiseDrawConductorAbove() As Guid
+        Public Overridable Function DisableRaiseDrawConductorAbove() As Guid Implements Primitives.GroupOM.DisableRaiseDrawConductorAbove
             ' While redraw is already disabled, no new token is issued. Only the first caller can
             ' lift the lock.
             If _no_raise_draw_conductor_above_lock Is Nothing Then '    req'd
@@ -58,7 +58,7 @@ Namespace Groups
         ''' Redraws this conductor and then walks up through the parents. The climb stops at a group
         ''' on another layer unless force is set, and force is passed up with it.
         ''' </summary>
-        Public Overridable Sub RaiseDrawConductorAbove(Optional force As Boolean = False)
+        Public Overridable Sub RaiseDrawConductorAbove(Optional force As Boolean = False) Implements Primitives.GroupOM.RaiseDrawConductorAbove
             If _no_raise_draw_conductor_above_lock IsNot Nothing Then
                 Return
 
@@ -127,7 +127,7 @@ Namespace Groups
         ''' Finds the circuit that occupies a slot, including a multi-phase circuit that starts in
         ''' an earlier slot and spans this one.
         ''' </summary>
-        Public Function _occupying_circuit_from_index(ByVal _index As UInteger) As CircuitOM
+        Public Function _occupying_circuit_from_index(ByVal _index As UInteger) As CircuitOM Implements Primitives.GroupOM._occupying_circuit_from_index
             Dim wc = TryCast(Atoms, WaysContainer(Of CircuitOM))
             '   circuit at index
 
@@ -221,7 +221,7 @@ Namespace Groups
 
         End Function
 
-        Public Sub ChangeOfKindHandler(_old_phase As Phase)
+        Public Sub ChangeOfKindHandler(_old_phase As Phase) Implements Primitives.CircuitOM.ChangeOfKindHandler
             ' Only floating elements that are not distribution boards are refreshed and regrown.
             If TypeOf TreeNode Is element AndAlso TypeOf TreeNode IsNot DistributionBoard AndAlso CType(TreeNode, element).Floating Then
                 SymbolUpdate()
@@ -250,7 +250,7 @@ Namespace Groups
         ''' This event-handler applies to all groups, especially a switchboard
         ''' which must update the set-up position
         ''' </remarks>
-        Public Overridable Sub ChangeOfPhaseHandler(_old_phase As Phase)
+        Public Overridable Sub ChangeOfPhaseHandler(_old_phase As Phase) Implements Primitives.CircuitOM.ChangeOfPhaseHandler
             ' The source takes the phase change first, so the switchboard step in the post
             ' operation reads the new phase.
             Source.ChangeOfPhaseHandler(_old_phase)
@@ -288,7 +288,7 @@ Namespace Groups
             End If
         End Sub
 
-        Public Overridable Sub _replace_graphic(_graphic As VDFTypes.BaseShape)
+        Public Overridable Sub _replace_graphic(_graphic As VDFTypes.BaseShape) Implements Primitives.CircuitOM._replace_graphic
 
             _source._replace_graphic(_graphic)
 
@@ -325,7 +325,7 @@ Namespace Groups
         ''' An Atoms entry wins over a switchboard at the same index. Here only managed switchboards
         ''' are looked up, and a switchboard comes back as its active switchboard.
         ''' </summary>
-        Public Function _circuit(ByVal index As UInteger) As CircuitOM
+        Public Function _circuit(ByVal index As UInteger) As CircuitOM Implements Primitives.ExposedGroupOM._circuit
             Dim atm = Atoms(index)
             Dim sb As SwitchBoardOM
 
@@ -451,7 +451,7 @@ Namespace Groups
         '''   for egrid
         ''' 
         ''' </remarks>
-        Public Function _circuit_extended(ByVal index As UInteger, Optional _include_inactive As Boolean = False) As CircuitOM
+        Public Function _circuit_extended(ByVal index As UInteger, Optional _include_inactive As Boolean = False) As CircuitOM Implements Primitives.ExposedGroupOM._circuit_extended
             Return _circuit_extended_from_containers(index, Me.List, Me.ListSwitchboards, Me.ListAllSwitchboards, _include_inactive)
 
         End Function
@@ -561,7 +561,7 @@ Namespace Groups
 
         End Sub
 
-        Public Overridable Sub _create_position_for_switchboard(ByRef _index As Integer, _switchboard As SwitchBoardOM)
+        Public Overridable Sub _create_position_for_switchboard(ByRef _index As Integer, _switchboard As SwitchBoardOM) Implements Primitives.GroupOM._create_position_for_switchboard
             '   extends ways-value for the current group by two
             '   and returns the first available index
 
@@ -600,7 +600,7 @@ Namespace Groups
         ''' <param name="_index"></param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Function _prefer_index(ByVal _switchboard As SwitchBoardOM, ByVal _index As UInteger) As Guid
+        Public Function _prefer_index(ByVal _switchboard As SwitchBoardOM, ByVal _index As UInteger) As Guid Implements Primitives.GroupOM._prefer_index
 
             ' Only one reservation per switchboard at a time. A second request while one is held
             ' gets no usable token and leaves the stored index alone.
@@ -619,7 +619,7 @@ Namespace Groups
 
         End Function
 
-        Public Sub _free_index(ByVal _guid As Guid, ByVal _switchboard As SwitchBoardOM)
+        Public Sub _free_index(ByVal _guid As Guid, ByVal _switchboard As SwitchBoardOM) Implements Primitives.GroupOM._free_index
             ' Only the holder of the matching token can release the reservation. Both entries are
             ' removed together.
             If _preferred_index.ContainsKey(_switchboard) Then
@@ -642,7 +642,7 @@ Namespace Groups
         ''' <param name="circuit"></param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Function _index_of(ByVal circuit As CircuitOM) As Integer
+        Public Function _index_of(ByVal circuit As CircuitOM) As Integer Implements Primitives.ExposedGroupOM._index_of
             ' Looks in Atoms, then in all switchboards, skipping managed switchboards. Returns -1
             ' when the circuit is in neither.
             Dim IsIndexValue As Integer = Atoms.IndexOf(circuit)
@@ -670,7 +670,7 @@ Namespace Groups
         ''' <param name="circuit"></param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Function _index_of_incl(ByVal circuit As CircuitOM) As Integer
+        Public Function _index_of_incl(ByVal circuit As CircuitOM) As Integer Implements Primitives.ExposedGroupOM._index_of_incl
             Dim IsIndexValue As Integer = Atoms.IndexOf(circuit)
 
             If IsIndexValue = -1 Then
@@ -706,7 +706,7 @@ Namespace Groups
         ''' available uint value
         ''' </returns>
         ''' <remarks></remarks>
-        Public Function _first_available_index(_phase As Phase) As UInteger
+        Public Function _first_available_index(_phase As Phase) As UInteger Implements Primitives.GroupOM._first_available_index
 
             ' Unlike _available_index, this check skips ManagedSwitchboards.
             Dim index As Integer, _available As Boolean
@@ -751,14 +751,14 @@ Namespace Groups
         ''' <param name="index"></param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Overridable Function _internal_index(ByVal index As UInteger) As UInteger
+        Public Overridable Function _internal_index(ByVal index As UInteger) As UInteger Implements Primitives.ExposedGroupOM._internal_index
 
             ' In the base class the node index and the internal index are the same.
             Return index
 
         End Function
 
-        Public Overridable Sub ChangeOfPhaseForSwitchboard()
+        Public Overridable Sub ChangeOfPhaseForSwitchboard() Implements Primitives.CircuitOM.ChangeOfPhaseForSwitchboard
 
             ' Without a parent group there is no position to realign.
             If Group Is Nothing Then
@@ -771,7 +771,7 @@ Namespace Groups
 
         End Sub
 
-        Public Sub _handle_downstream_switchboard(_circuit As CircuitOM)
+        Public Sub _handle_downstream_switchboard(_circuit As CircuitOM) Implements Primitives.GroupOM._handle_downstream_switchboard
 
             Dim sb As SwitchBoardOM
             For j As Integer = 0 To AllSwitchboards.Length - 1
@@ -795,7 +795,7 @@ Namespace Groups
         ''' if circuit is not on load for some reason
         ''' </summary>
         ''' <remarks></remarks>
-        Public Sub _redraw_conductors_for_unmanaged_dbs()
+        Public Sub _redraw_conductors_for_unmanaged_dbs() Implements Primitives.GroupOM._redraw_conductors_for_unmanaged_dbs
 
             Dim sb As SwitchBoardOM
             For j As Integer = 0 To AllSwitchboards.Length - 1
@@ -1017,7 +1017,7 @@ Namespace Groups
 
         End Function
 
-        Public Overridable Function _find_node_index_from_real_index(ByVal idx As UInteger, Optional _object As CircuitOM = Nothing) As UInteger
+        Public Overridable Function _find_node_index_from_real_index(ByVal idx As UInteger, Optional _object As CircuitOM = Nothing) As UInteger Implements Primitives.GroupOM._find_node_index_from_real_index
 
             Return _find_node_index_from_real_index_internal(idx, _object, Me.Atoms)
 
@@ -1031,7 +1031,7 @@ Namespace Groups
         ''' <param name="_object"></param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Function _find_node_index_from_real_index_for_orphan_functions(ByVal idx As UInteger, Optional _object As CircuitOM = Nothing) As UInteger
+        Public Function _find_node_index_from_real_index_for_orphan_functions(ByVal idx As UInteger, Optional _object As CircuitOM = Nothing) As UInteger Implements Primitives.GroupOM._find_node_index_from_real_index_for_orphan_functions
             ' Counts only occupied slots from 0 to idx and stops before _object if it is met. rt
             ' starts at -1 so the first occupied slot maps to 0. Example: slots 0 and 2 occupied
             ' with idx 3 gives 1.

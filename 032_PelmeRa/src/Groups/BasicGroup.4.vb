@@ -9,7 +9,6 @@ Namespace Groups
         Implements GroupOM, CircuitOM, IEnumerable(Of gPoint), ISerializable, ElectricalOMCommon.Undo.IUndoRedo, ElectricalOMCommon.Undo.IUndoHistoryOwner
 
 #Disable Warning IDE1006 ' Naming Styles
-        Private _preferred_index As New Dictionary(Of CircuitOM, UInt32)
 #Enable Warning IDE1006 ' Naming Styles
 
 
@@ -20,7 +19,7 @@ Namespace Groups
         ''' </summary>
         Public Overridable Function _find_real_index_from_node_index_internal_for_shift(index As Integer, parent As Tree.TreeNode, _alternating As Boolean) As UInteger
             Dim kind As UInt32 = 3
-            If (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Supply AndAlso CType(parent, ElectricalOMCommon.supply).type = Electrical.TypeMeasurement.SingleP) OrElse (TypeOf parent Is ElectricalOMCommon.element AndAlso CType(parent, ElectricalOMCommon.element).type = Electrical.TypeMeasurement.SingleP) OrElse (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.SwitchBoard AndAlso CType(parent, ElectricalOMCommon.DistributionBoard)._TransformerInverter) Then
+            If (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Supply AndAlso CType(parent, ElectricalOMCommon.supply).type = Electrical.TypeMeasurement.SingleP) OrElse (TypeOf parent Is ElectricalOMCommon.element AndAlso CType(parent, ElectricalOMCommon.element).type = Electrical.TypeMeasurement.SingleP) OrElse (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.SwitchBoard AndAlso CType(parent, ElectricalOMCommon.db)._TransformerInverter) Then
                 kind = 1
             End If
             Dim _kind As UInt32
@@ -79,7 +78,7 @@ Namespace Groups
         ''' Alternation between the two sides applies only when parent.kind() is 1 or 2 and the
         ''' parent is not a SingleSourceOM.
         ''' </summary>
-        Public Overridable Function _find_real_index_from_node_index_internal(index As Integer, parent As Tree.TreeNode) As UInteger
+        Public Overridable Function _find_real_index_from_node_index_internal(index As Integer, parent As Tree.TreeNode) As UInteger Implements Primitives.GroupOM._find_real_index_from_node_index_internal
             Dim kind As UInt32
 
             kind = 3
@@ -89,7 +88,7 @@ Namespace Groups
 
             ' Blocks are one way wide on single-phase supplies and elements, and three ways wide
             ' otherwise.
-            If (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Supply AndAlso CType(parent, ElectricalOMCommon.supply).type = Electrical.TypeMeasurement.SingleP) OrElse (TypeOf parent Is ElectricalOMCommon.element AndAlso (CType(parent, ElectricalOMCommon.element).type = Electrical.TypeMeasurement.SingleP OrElse (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.SwitchBoard AndAlso CType(parent, ElectricalOMCommon.DistributionBoard)._TransformerInverter))) Then
+            If (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Supply AndAlso CType(parent, ElectricalOMCommon.supply).type = Electrical.TypeMeasurement.SingleP) OrElse (TypeOf parent Is ElectricalOMCommon.element AndAlso (CType(parent, ElectricalOMCommon.element).type = Electrical.TypeMeasurement.SingleP OrElse (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.SwitchBoard AndAlso CType(parent, ElectricalOMCommon.db)._TransformerInverter))) Then
                 kind = 1
             End If
 
@@ -148,7 +147,7 @@ Namespace Groups
             Dim index As Integer = parent.Nodes.IndexOf(node)
             Return _find_real_index_from_node_index_internal_for_shift(index, parent, _alternating)
         End Function
-        Public Overridable Function _find_real_index_from_node_index(node As Tree.TreeNode, parent As Tree.TreeNode) As UInteger
+        Public Overridable Function _find_real_index_from_node_index(node As Tree.TreeNode, parent As Tree.TreeNode) As UInteger Implements Primitives.GroupOM._find_real_index_from_node_index
             Dim index As Integer = parent.Nodes.IndexOf(node)
             Return _find_real_index_from_node_index_internal(index, parent)
         End Function
@@ -157,7 +156,7 @@ Namespace Groups
         ''' Lists the free ways of this board that can take a new circuit of the requested phase
         ''' count. A spare held by a switchboard is never offered.
         ''' </summary>
-        Public Function _indexes_available(_three_phase As Boolean) As WayInformation()
+        Public Function _indexes_available(_three_phase As Boolean) As WayInformation() Implements Primitives.GroupOM._indexes_available
             Dim parent As Tree.TreeNode = TreeNode
             Dim nodes As ElectricalOMCommon.Tree.ExtendedTreeNodeCollection = parent.Nodes
             Dim ways As New List(Of WayInformation)
@@ -234,7 +233,7 @@ Namespace Groups
         ''' <summary>
         ''' Only L1, L2 and L3 count as single-phase. The Tpp phases make this False.
         ''' </summary>
-        Public Function _single_ph() As Boolean Implements CircuitOM._single_ph
+        Public Function _single_ph() As Boolean Implements CircuitOM._single_ph, Primitives.GroupOM._single_ph
             Return Phase = Elements.Phase.L1 Or Phase = Elements.Phase.L2 Or Phase = Elements.Phase.L3
         End Function
         Public Overridable Function Incomer() As VDFTypes.Conductor Implements CircuitOM.Incomer
@@ -256,7 +255,7 @@ Namespace Groups
             _check_undo()
             Source.DeleteConductors()
         End Sub
-        Public Sub DeleteConductor(_index As UInt32)
+        Public Sub DeleteConductor(_index As UInt32) Implements Primitives.CircuitOM.DeleteConductor
             _check_undo()
             Source.DeleteConductor(_index)
         End Sub
@@ -279,7 +278,7 @@ Namespace Groups
         Public Sub _DrawGrips() Implements CircuitOM._DrawGrips
             _source._DrawGrips()
         End Sub
-        Public Overridable Sub Cleanup(group As LayoutOM)
+        Public Overridable Sub Cleanup(group As LayoutOM) Implements Primitives.BaseOM.Cleanup
             _check_undo()
             For Each item In Atoms
                 item.RemoveFigureToGroup(group)
@@ -327,7 +326,7 @@ Namespace Groups
         ''' Only the Guid handed out by DisableRaiseDrawConductor releases the lock. Any other value
         ''' leaves drawing disabled.
         ''' </summary>
-        Public Overridable Sub EnableRaiseDrawConductor(_guid As Guid)
+        Public Overridable Sub EnableRaiseDrawConductor(_guid As Guid) Implements Primitives.GroupOM.EnableRaiseDrawConductor
             If _no_raise_draw_conductor_lock IsNot Nothing AndAlso _guid.Equals(_no_raise_draw_conductor_lock) Then
                 _no_raise_draw_conductor_lock = Nothing
             End If
@@ -336,7 +335,7 @@ Namespace Groups
         ''' The first caller owns the lock. A call made while locked gets no token of its own, so it
         ''' cannot re-enable drawing.
         ''' </summary>
-        Public Overridable Function DisableRaiseDrawConductor() As Guid
+        Public Overridable Function DisableRaiseDrawConductor() As Guid Implements Primitives.GroupOM.DisableRaiseDrawConductor
             If _no_raise_draw_conductor_lock Is Nothing Then
                 _no_raise_draw_conductor_lock = Guid.NewGuid
                 Return _no_raise_draw_conductor_lock
@@ -360,7 +359,7 @@ Namespace Groups
         Protected Overridable Function _condition_to_raise_draw_conductor() As Boolean
             Return Not ElectricalOMCommon.Functions.SkipRaiseDrawConductor AndAlso _no_raise_draw_conductor_lock Is Nothing
         End Function
-        Public Overridable Sub RaiseDrawConductorForMovement()
+        Public Overridable Sub RaiseDrawConductorForMovement() Implements Primitives.CircuitOM.RaiseDrawConductorForMovement
             RaiseDrawConductor()
         End Sub
 
@@ -379,7 +378,7 @@ Namespace Groups
             End If
         End Sub
 
-        Public Overridable Sub RaiseDrawConductor() Implements GroupOM.RaiseDrawConductor
+        Public Overridable Sub RaiseDrawConductor() Implements GroupOM.RaiseDrawConductor, Primitives.CircuitOM.RaiseDrawConductor
             If _condition_to_raise_draw_conductor() Then
                 _RaiseDrawConductor()
             End If
@@ -410,7 +409,7 @@ Namespace Groups
         ''' While layout is disabled the request is not dropped. It is recorded in
         ''' NeedsRaiseNeedLayout instead.
         ''' </summary>
-        Public Overridable Sub RaiseNeedLayout() Implements GroupOM.RaiseNeedLayout
+        Public Overridable Sub RaiseNeedLayout() Implements GroupOM.RaiseNeedLayout, Primitives.CircuitOM.RaiseNeedLayout
             Dim eff = _effective_group()
             If eff IsNot Nothing AndAlso eff.Layer Is Layer AndAlso Not _no_need_layout Then
                 eff._SendForLayout(Me)
@@ -492,19 +491,19 @@ Namespace Groups
         ''' The device change goes to the source feeder first. After that the group updates and asks
         ''' its layout group for a new layout.
         ''' </summary>
-        Public Overridable Sub InstallContactDevice(device As VDFTypes.Device) Implements VDFTypes.DeviceHolderOM.InstallContactDevice
+        Public Overridable Sub InstallContactDevice(device As VDFTypes.Device) Implements VDFTypes.DeviceHolderOM.InstallContactDevice, Primitives.CircuitOM.InstallContactDevice
             _check_undo()
             _source.InstallContactDeviceFromGroup(device)
             Update()
             RaiseNeedLayout()
         End Sub
-        Public Overridable Sub InstallContactDeviceAt(device As VDFTypes.Device, lindex As UInteger) Implements VDFTypes.DeviceHolderOM.InstallContactDeviceAt
+        Public Overridable Sub InstallContactDeviceAt(device As VDFTypes.Device, lindex As UInteger) Implements VDFTypes.DeviceHolderOM.InstallContactDeviceAt, Primitives.CircuitOM.InstallContactDeviceAt
             _check_undo()
             _source.InstallContactDeviceAtFromGroup(device, lindex)
             Update()
             RaiseNeedLayout()
         End Sub
-        Public Overridable Sub RemoveContactDeviceAt(lindex As UInteger) Implements VDFTypes.DeviceHolderOM.RemoveContactDeviceAt
+        Public Overridable Sub RemoveContactDeviceAt(lindex As UInteger) Implements VDFTypes.DeviceHolderOM.RemoveContactDeviceAt, Primitives.CircuitOM.RemoveContactDeviceAt
             _check_undo()
             _source.RemoveContactDeviceAtFromGroup(lindex)
             Update()
@@ -563,14 +562,14 @@ Namespace Groups
             _small3ph = cp._small3ph
         End Sub
 
-        Public Overridable Sub _add_figures_to_group(_group As MiviTro.Professional.vdPrimaries.vdGroup)
+        Public Overridable Sub _add_figures_to_group(_group As MiviTro.Professional.vdPrimaries.vdGroup) Implements Primitives.CircuitOM._add_figures_to_group
         End Sub
 
         ''' <summary>
         ''' Runs at most once for each time _is_recent is set, because the flag is cleared before
         ''' the figures are re-documented.
         ''' </summary>
-        Public Overridable Sub _restore_old_state()
+        Public Overridable Sub _restore_old_state() Implements Primitives.GroupOM._restore_old_state
             If _is_recent Then
                 _is_recent = False
                 _obtain_root_container()
@@ -578,7 +577,7 @@ Namespace Groups
             End If
         End Sub
 
-        Public Sub _add_to_containers()
+        Public Sub _add_to_containers() Implements Primitives.GroupOM._add_to_containers
             ' Nothing is added to the root container while the group floats for undo.
             If Not _floating_for_undo() Then
                 Dim root As RootContainer = _obtain_root_container()

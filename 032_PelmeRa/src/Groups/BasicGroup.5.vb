@@ -119,13 +119,13 @@ Namespace Groups
         ''' pointed at their presentation copies, and only then are handlers reconnected, so they
         ''' attach to the copies.
         ''' </summary>
-        Public Overridable Sub _presentation_mode_mirror_post_op(ByVal _original As CircuitOM)
+        Public Overridable Sub _presentation_mode_mirror_post_op(ByVal _original As CircuitOM) Implements Primitives.ComparableBaseOM._presentation_mode_mirror_post_op
             _source._presentation_mode_mirror_post_op(_original)
             _parent = CType(_repaired_circuit(CType(_parent, CircuitOM)), LayoutOM)
             _repair_pointers_containers()
             _virtual_connect_handlers()
         End Sub
-        Public Overridable Sub _presentation_mode_mirror_post_op_two(ByVal _original As CircuitOM)
+        Public Overridable Sub _presentation_mode_mirror_post_op_two(ByVal _original As CircuitOM) Implements Primitives.ComparableBaseOM._presentation_mode_mirror_post_op_two
         End Sub
         ''' <summary>
         ''' This guard stops recursion back into this group through its members. The presentation
@@ -216,7 +216,7 @@ Namespace Groups
         End Sub
 
         Public Overrides Function ToString() As String
-            Dim _db As ElectricalOMCommon.DistributionBoard = TryCast(TreeNode, ElectricalOMCommon.DistributionBoard)
+            Dim _db As ElectricalOMCommon.db = TryCast(TreeNode, ElectricalOMCommon.db)
             Dim _supply_node As ElectricalOMCommon.supply = TryCast(TreeNode, ElectricalOMCommon.supply)
             ' A board with a parent uses its schematic description, a root board uses its plain
             ' description, and a supply uses its tree text.
@@ -281,7 +281,7 @@ Namespace Groups
             Next
         End Sub
 
-        Public Overridable Sub _remove_as_supply_to_downstream_switchboards()
+        Public Overridable Sub _remove_as_supply_to_downstream_switchboards() Implements Primitives.GroupOM._remove_as_supply_to_downstream_switchboards
             Dim _switchboard As SwitchBoardOM
             For i As Integer = 0 To CInt(AllSwitchboards.Length - 1)
                 _switchboard = CType(AllSwitchboards.Item(CUInt(i)), SwitchBoardOM)
@@ -310,7 +310,7 @@ Namespace Groups
         Protected Overridable Sub _dispose_downstream_circuits()
             ' When the tree node is a busbar trunking section that is disposing itself for section
             ' functions, trunking members survive; all other members are disposed.
-            Dim _keep_trunking As Boolean = TypeOf TreeNode Is ElectricalOMCommon.DistributionBoard AndAlso CType(TreeNode, ElectricalOMCommon.DistributionBoard).BusBarTrunkingSection AndAlso CType(TreeNode, ElectricalOMCommon.DistributionBoard)._tmp_disposeSelfForSectionFunctions
+            Dim _keep_trunking As Boolean = TypeOf TreeNode Is ElectricalOMCommon.db AndAlso CType(TreeNode, ElectricalOMCommon.db).BusBarTrunkingSection AndAlso CType(TreeNode, ElectricalOMCommon.db)._tmp_disposeSelfForSectionFunctions
             For Each _local_circuit As CircuitOM In Atoms.Store
                 If Not _keep_trunking OrElse Not TypeOf _local_circuit Is TrunkingOM Then
                     _local_circuit.Dispose()
@@ -358,7 +358,7 @@ Namespace Groups
             End Get
         End Property
 
-        Public Function getPageRef() As String
+        Public Function getPageRef() As String Implements Primitives.GroupOM.getPageRef
             Dim _root_container As RootContainer = _obtain_root_container()
             ' Layer labels are stored as one string joined by "#@@#", with the page in the fourth
             ' field. For example, "a#@@#b#@@#c#@@#12" gives " (Page: 12)" in English. With fewer
@@ -381,16 +381,16 @@ Namespace Groups
             End Set
         End Property
 
-        Public Overridable Function _layer_ok() As Boolean
+        Public Overridable Function _layer_ok() As Boolean Implements Primitives.GroupOM._layer_ok
             Return True
         End Function
 
-        Public Sub ForceInternalLayer(ByVal _new_layer As vdLayer)
+        Public Sub ForceInternalLayer(ByVal _new_layer As vdLayer) Implements Primitives.CircuitOM.ForceInternalLayer
             _check_undo()
             _source.ForceInternalLayer(_new_layer)
         End Sub
 
-        Public Overridable Property Layer(Optional ByVal _post_op As Boolean = False) As vdLayer Implements BaseOM.Layer
+        Public Overridable Property Layer(Optional ByVal _post_op As Boolean = False) As vdLayer Implements BaseOM.Layer, Primitives.BaseOM.Layer
             Get
                 Return CType(Source.Layer, vdLayer)
             End Get
@@ -581,7 +581,7 @@ Namespace Groups
         ''' Only the first caller gets a token. Calls made while the lock is held get a default Guid
         ''' and change nothing.
         ''' </summary>
-        Public Function DisableInitialization() As Guid
+        Public Function DisableInitialization() As Guid Implements Primitives.GroupOM.DisableInitialization
             Dim _guid As Guid = Nothing
             If _lock_initialization Is Nothing Then
                 _check_undo()
@@ -596,7 +596,7 @@ Namespace Groups
         ''' A token that doesn't match leaves the lock in place. _check_undo runs before the token
         ''' test, so an undo point is recorded even then.
         ''' </summary>
-        Public Sub EnableInitialization(ByVal _guid As Guid)
+        Public Sub EnableInitialization(ByVal _guid As Guid) Implements Primitives.GroupOM.EnableInitialization
             If _lock_initialization IsNot Nothing Then
                 _check_undo()
                 If _lock_initialization.Equals(_guid) Then
@@ -609,7 +609,7 @@ Namespace Groups
         ''' <summary>
         ''' This uses the same token scheme as DisableInitialization, with its own independent lock.
         ''' </summary>
-        Public Function DisableInstallDevices() As Guid
+        Public Function DisableInstallDevices() As Guid Implements Primitives.ExposedGroupOM.DisableInstallDevices
             Dim _guid As Guid = Nothing
             If _lock_install_devices Is Nothing Then
                 _check_undo()
@@ -620,7 +620,7 @@ Namespace Groups
             Return _guid
         End Function
 
-        Public Sub EnableInstallDevices(ByVal _guid As Guid)
+        Public Sub EnableInstallDevices(ByVal _guid As Guid) Implements Primitives.ExposedGroupOM.EnableInstallDevices
             If _lock_install_devices IsNot Nothing Then
                 _check_undo()
                 If _lock_install_devices.Equals(_guid) Then
@@ -736,12 +736,6 @@ Namespace Groups
                 _check_undo()
                 Source.RetainOrientation = value
             End Set
-        End Property
-
-        Public ReadOnly Property NoRegrow As Boolean
-            Get
-                Return CBool(Source.NoRegrow)
-            End Get
         End Property
 
     End Class

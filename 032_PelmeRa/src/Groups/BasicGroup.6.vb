@@ -108,10 +108,10 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
             Me.Source.RequiresDevicesInstallation = value
         End Set
     End Property
-    Public Overridable Sub _copy_contact_from(ByVal _old_contact() As LinkedList(Of BaseShape))
+    Public Overridable Sub _copy_contact_from(ByVal _old_contact() As LinkedList(Of BaseShape)) Implements Primitives.GroupOM._copy_contact_from
         Me.Internal._copy_contact_from(_old_contact)
     End Sub
-    Public Overridable Function _retrieve_contact_devices() As LinkedList(Of BaseShape)()
+    Public Overridable Function _retrieve_contact_devices() As LinkedList(Of BaseShape)() Implements Primitives.GroupOM._retrieve_contact_devices
         Return Me.Internal._retrieve_alt_contact_devices
     End Function
     Public Property ContactDevices As LinkedList(Of BaseShape)
@@ -138,7 +138,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
             Me.Source.ExternalDevices = value
         End Set
     End Property
-    Public Sub PrepareForCopy()
+    Public Sub PrepareForCopy() Implements Primitives.CircuitOM.PrepareForCopy
         Me.Source.PrepareForCopy()
     End Sub
 #End Region
@@ -242,7 +242,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     See the base class for more information
     ''' </summary>
     ''' <remarks></remarks>
-    Public Overridable WriteOnly Property QuickDisplacement As Object Implements CircuitOM.QuickDisplacement 'required for undo on layout
+    Public Overridable WriteOnly Property QuickDisplacement As Object Implements CircuitOM.QuickDisplacement, Primitives.BaseOM.QuickDisplacement 'required for undo on layout
         Set(ByVal value As Object)
             Me._check_undo_ecs_matrix()
             ' Applies the same displacement and undo step as Displacement.
@@ -583,7 +583,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     ''' </summary>
     ''' <param name="gp">Displacement point</param>
     ''' <remarks></remarks>
-    Public Overridable Sub BoxDisplacement(ByVal gp As gPoint)
+    Public Overridable Sub BoxDisplacement(ByVal gp As gPoint) Implements Primitives.GroupOM.BoxDisplacement
         Me._check_undo_groupboxes()
         ' Boxes that are missing or empty are rebuilt through a full Update rather than shifted.
         If Me.Bounds IsNot Nothing And Me._b_no_incomer IsNot Nothing And Me._b_for_conductors IsNot Nothing Then
@@ -658,7 +658,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     Forces a Box Update on the decendant source component.
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub SymbolUpdate() Implements LayoutOM.SymbolUpdate
+    Public Sub SymbolUpdate() Implements LayoutOM.SymbolUpdate, Primitives.CircuitOM.SymbolUpdate
         Me._check_undo()
         Me.Source.SymbolUpdate()
     End Sub
@@ -667,7 +667,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     ''' Notify to vdgroup the presence of this group by calling the update on the upper layer
     ''' </summary>
     ''' <remarks></remarks>
-    Public Overridable Sub _notify_vdgroups()
+    Public Overridable Sub _notify_vdgroups() Implements Primitives.CircuitOM._notify_vdgroups
         Me._update_shape_to_vdgroup()
     End Sub
 #Region " Add Shapes to VDGROUP "
@@ -697,7 +697,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     Protected Sub _update_leveled_shapes_to_vdgroup_internal(ByVal _circuit As CircuitOM,
                                                              ByVal _levels As Dictionary(Of LowerLeveledFeeder, LowerLeveledFeeder))
     End Sub
-    Public Overridable Sub _update_shape_to_vdgroup(ByVal _circuit As CircuitOM) Implements CircuitOM._update_shape_to_vdgroup
+    Public Overridable Sub _update_shape_to_vdgroup(ByVal _circuit As CircuitOM) Implements CircuitOM._update_shape_to_vdgroup, Primitives.GroupOM._update_shape_to_vdgroup
         ' The notification climbs the parent chain first, so the topmost layout handles it before
         ' this group's own hook, which does nothing at this level.
         If Me._parent IsNot Nothing Then Me._parent._update_shape_to_vdgroup(_circuit)
@@ -705,7 +705,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     End Sub
     Public Overridable Sub _update_leveled_shapes_to_vdgroup(ByVal _circuit As CircuitOM,
                                                              ByVal _levels As Dictionary(Of LowerLeveledFeeder, LowerLeveledFeeder)) _
-        Implements CircuitOM._update_leveled_shapes_to_vdgroup
+        Implements CircuitOM._update_leveled_shapes_to_vdgroup, Primitives.GroupOM._update_leveled_shapes_to_vdgroup
         If Me._parent IsNot Nothing Then Me._parent._update_leveled_shapes_to_vdgroup(_circuit, _levels)
         Me._update_leveled_shapes_to_vdgroup_internal(_circuit, _levels)
     End Sub

@@ -27,7 +27,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
 
 #Region "CircuitOM"
 
-    Public Overridable Sub _db_cable_change(_db As CircuitOM) Implements CircuitOM._db_cable_change
+    Public Overridable Sub _db_cable_change(_db As CircuitOM) Implements CircuitOM._db_cable_change, Primitives.GroupOM._db_cable_change
         ' Called first, as in every mutator here, so the check happens before Internal is changed.
         _check_undo()
 
@@ -127,23 +127,23 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     End Sub
 
     'BUG#6072
-    Public Overridable Sub GeneralDescription(Optional calcUpdate As Boolean = False)
+    Public Overridable Sub GeneralDescription(Optional calcUpdate As Boolean = False) Implements Primitives.CircuitOM.GeneralDescription
 
     End Sub
 
-    Public Function CableSymbolizationString() As String
+    Public Function CableSymbolizationString() As String Implements Primitives.CircuitOM.CableSymbolizationString
         _check_undo()
 
         Return Internal.CableSymbolizationString
     End Function
 
-    Public Overridable Sub CableSymbolization(Optional redraw As Boolean = True, Optional for_refresh As Boolean = False)
+    Public Overridable Sub CableSymbolization(Optional redraw As Boolean = True, Optional for_refresh As Boolean = False) Implements Primitives.CircuitOM.CableSymbolization
         _check_undo()
         Internal._CableSymbolization()
         Update()
     End Sub
 
-    Public Overridable Sub IncomerDevice()
+    Public Overridable Sub IncomerDevice() Implements Primitives.CircuitOM.IncomerDevice
         _check_undo()
         Internal.IncomerDevice()
         Update()
@@ -179,12 +179,12 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
 #End Region
 
 #Region "relationship with other groups"
-    Public Function _upstream(_circuit As CircuitOM) As Boolean Implements CircuitOM._upstream
+    Public Function _upstream(_circuit As CircuitOM) As Boolean Implements CircuitOM._upstream, Primitives.GroupOM._upstream
 
     End Function
 
     'should be overwritten as necessary
-    Public Overridable Function _downstream(_circuit As CircuitOM) As Boolean Implements CircuitOM._downstream
+    Public Overridable Function _downstream(_circuit As CircuitOM) As Boolean Implements CircuitOM._downstream, Primitives.GroupOM._downstream
         ' A re-entrant call returns the Boolean default, False, so a cyclic link cannot recurse
         ' forever.
         If _going_downstream = False Then
@@ -211,7 +211,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         End If
     End Function
 
-    Public Overridable Function _downstream_for_layer_transfer(_circuit As CircuitOM, _begun_dispose As Boolean, ByRef visited As List(Of CircuitOM)) As Boolean Implements CircuitOM._downstream_for_layer_transfer
+    Public Overridable Function _downstream_for_layer_transfer(_circuit As CircuitOM, _begun_dispose As Boolean, ByRef visited As List(Of CircuitOM)) As Boolean Implements CircuitOM._downstream_for_layer_transfer, Primitives.GroupOM._downstream_for_layer_transfer
         ' The visited list is shared ByRef across the whole walk, so a group reached twice returns
         ' False instead of looping through cyclic links.
         If visited.Contains(Me) Then Return False
@@ -257,7 +257,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         Return result
     End Function
 
-    Public Overridable Function _upstream_groups() As OrderedSet(Of GroupOM) Implements CircuitOM._upstream_groups
+    Public Overridable Function _upstream_groups() As OrderedSet(Of GroupOM) Implements CircuitOM._upstream_groups, Primitives.GroupOM._upstream_groups
         Dim result As New OrderedSet(Of GroupOM)
 
         ' A re-entrant call gets an empty set rather than recursing.
@@ -274,7 +274,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         Return result
     End Function
 
-    Public Function _downstream_groups(Optional _flow As Boolean = False) As OrderedSet(Of GroupOM)
+    Public Function _downstream_groups(Optional _flow As Boolean = False) As OrderedSet(Of GroupOM) Implements Primitives.GroupOM._downstream_groups
         Dim result As New OrderedSet(Of GroupOM)
 
         ' A nested call returns an empty set. Nested levels use the default _flow of False, so
@@ -299,7 +299,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         Return result
     End Function
 
-    Public Function _downstream_groups_not_eligible_for_supply(ByRef visited_g As List(Of CircuitOM)) As OrderedSet(Of GroupOM)
+    Public Function _downstream_groups_not_eligible_for_supply(ByRef visited_g As List(Of CircuitOM)) As OrderedSet(Of GroupOM) Implements Primitives.GroupOM._downstream_groups_not_eligible_for_supply
         ' Returns Nothing for an already visited group, so callers must test for Nothing before
         ' merging.
         If visited_g.Contains(Me) Then Return Nothing
@@ -319,7 +319,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         Return result
     End Function
 
-    Public Sub _reorder_downstream_switchboards_supplies()
+    Public Sub _reorder_downstream_switchboards_supplies() Implements Primitives.GroupOM._reorder_downstream_switchboards_supplies
         ' Active switchboards are included because _flow is False. Only switchboard entries are
         ' reordered and redrawn.
         For Each g In _downstream_groups(False)
@@ -331,7 +331,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         Next
     End Sub
 
-    Public Function DisablePrepareForCopy() As Guid
+    Public Function DisablePrepareForCopy() As Guid Implements Primitives.CircuitOM.DisablePrepareForCopy
         ' Only during an undo copy. Otherwise the default Guid is returned and Source is not
         ' touched.
         If CopyingForUndo Then
@@ -339,7 +339,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         End If
     End Function
 
-    Public Sub EnablePrepareForCopy(_guid As Guid)
+    Public Sub EnablePrepareForCopy(_guid As Guid) Implements Primitives.CircuitOM.EnablePrepareForCopy
         ' Expects the Guid returned by DisablePrepareForCopy, and acts only during an undo copy.
         If CopyingForUndo Then
             Source.EnablePrepareForCopy(_guid)
@@ -369,22 +369,20 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         _undo_history.Undo()
     End Function
 
-    Public Function _has_replacement_redo() As Boolean
+    Public Function _has_replacement_redo() As Boolean Implements Primitives.BaseOM._has_replacement_redo
         ' AndAlso means the cast is reached only when a redo exists. Any other history type then
         ' raises InvalidCastException.
         Return _undo_history.HasRedo AndAlso CType(_undo_history, Elements.FiguresUndoHistory)._has_replacement_redo()
     End Function
 
-    Public Function _has_replacement_undo() As Boolean
+    Public Function _has_replacement_undo() As Boolean Implements Primitives.BaseOM._has_replacement_undo
         Return _undo_history.HasUndo AndAlso CType(_undo_history, Elements.FiguresUndoHistory)._has_replacement_undo()
     End Function
 
-    Public Class GroupReplaceUndoAction
+    Partial Public Class GroupReplaceUndoAction
         Inherits Undo.SetSourceUndoAction
 
         Private _group As BasicGroup(Of SourceType)
-        Private _copy As GroupOM
-        Private _original As GroupOM
 
 
         Friend _circuit_guid_to_restore As Guid?

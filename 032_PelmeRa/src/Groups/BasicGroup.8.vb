@@ -47,7 +47,7 @@ Namespace Groups
 
         End Sub
 
-        Public Overridable Sub _check_undo()
+        Public Overridable Sub _check_undo() Implements Primitives.ComparableBaseOM._check_undo
             ' Nothing is stored without an active tree view, and a figure copy is skipped once
             ' the history already has replacements.
             If _undo_active AndAlso _begin_undo() AndAlso Not _undo_history._has_replacements Then
@@ -67,14 +67,14 @@ Namespace Groups
         End Function
 
         'The graphic is needed for cases in which the figures would have been changed significantly by executing the command
-        Public Overridable Sub _check_undo_ecs_matrix()
+        Public Overridable Sub _check_undo_ecs_matrix() Implements Primitives.BaseOM._check_undo_ecs_matrix
             ' One snapshot per history is enough here: an existing ECS entry or graphic both
             ' count, and the graphic is stored instead of the matrix.
             If _undo_active AndAlso _begin_undo() AndAlso Not (_undo_history._has_ecs Or _has_graphic_for_undo()) Then 'Does it have this thing?
                 _store_graphic_for_undo()
             End If
         End Sub
-        Public Overridable Sub _check_undo_layer()
+        Public Overridable Sub _check_undo_layer() Implements Primitives.BaseOM._check_undo_layer
             If _undo_active AndAlso _begin_undo() AndAlso Not _undo_history._has_layer Then 'Does it have this thing?
                 _store_layer_for_undo()
             End If
@@ -117,23 +117,23 @@ Namespace Groups
         End Property
 
 
-        Public Overridable Sub _add_conductor_replace_undo_action(conductor As ConductorOM)
+        Public Overridable Sub _add_conductor_replace_undo_action(conductor As ConductorOM) Implements Primitives.CircuitOM._add_conductor_replace_undo_action
             If _undo_active AndAlso _begin_undo() Then
                 Functions._add_conductor_replace_internal(Me, _undo_history, conductor)
             End If
         End Sub
 
-        Public Overridable Sub _add_conductor_ecs_undo_action(conductor As ConductorOM)
+        Public Overridable Sub _add_conductor_ecs_undo_action(conductor As ConductorOM) Implements Primitives.CircuitOM._add_conductor_ecs_undo_action
             If _undo_active AndAlso _begin_undo() Then
                 Functions._add_conductor_ecs_internal(Me, _undo_history, conductor)
             End If
         End Sub
-        Public Overridable Sub _add_conductor_layer_undo_action(conductor As ConductorOM)
+        Public Overridable Sub _add_conductor_layer_undo_action(conductor As ConductorOM) Implements Primitives.CircuitOM._add_conductor_layer_undo_action
             If _undo_active AndAlso _begin_undo() Then
                 Functions._add_conductor_layer_internal(Me, _undo_history, conductor)
             End If
         End Sub
-        Public Sub _remove_to_supply_sbs(_index As UInt32)
+        Public Sub _remove_to_supply_sbs(_index As UInt32) Implements Primitives.GroupOM._remove_to_supply_sbs
             ' The snapshot is taken before the list changes; the slot is removed only if it
             ' holds a switchboard.
             Me._check_undo()
@@ -141,7 +141,7 @@ Namespace Groups
                 Me.AllSwitchboards.RemoveAt(_index)
             End If
         End Sub
-        Public Sub _add_to_supply_sbs(_index As UInt32, _switchboard As SwitchBoardOM)
+        Public Sub _add_to_supply_sbs(_index As UInt32, _switchboard As SwitchBoardOM) Implements Primitives.GroupOM._add_to_supply_sbs
             Me._check_undo()
             Me.AllSwitchboards.Insert(_index, _switchboard)
         End Sub
@@ -154,7 +154,7 @@ Namespace Groups
                 PendingSearch = value
             End Set
         End Property
-        Public Function _has_own_switchboard() As Boolean
+        Public Function _has_own_switchboard() As Boolean Implements Primitives.GroupOM._has_own_switchboard
             For _i As Integer = 0 To Me.Atoms.Length - 1
                 If TypeOf Me.Atoms.Item(_i) Is SwitchBoardOM Then
                     Return True
@@ -162,7 +162,7 @@ Namespace Groups
             Next
             Return False
         End Function
-        Public Function _has_switchboard() As Boolean
+        Public Function _has_switchboard() As Boolean Implements Primitives.GroupOM._has_switchboard
             For _i As Integer = 0 To Me.Atoms.Length - 1
                 ' Unlike _has_own_switchboard, this checks the extended circuit at each index
                 ' rather than the atom itself.
@@ -172,7 +172,7 @@ Namespace Groups
             Next
             Return False
         End Function
-        Public Function _will_run_layout() As Boolean
+        Public Function _will_run_layout() As Boolean Implements Primitives.GroupOM._will_run_layout
             ' Layout runs unless swapped, when the group has its own switchboard or either
             ' layout flag is off; e.g. NoRegrow and NoInitialLayout both True with no own
             ' switchboard gives False.
@@ -180,7 +180,7 @@ Namespace Groups
         End Function
         ''Returns true if the group has any switchboard in the range
         ''A switchboard must have at aleast two modules to be in range
-        Public Function _has_switchboard_in_range(_bottom As UInt32, _top As UInt32) As Boolean
+        Public Function _has_switchboard_in_range(_bottom As UInt32, _top As UInt32) As Boolean Implements Primitives.GroupOM._has_switchboard_in_range
             ' The top index is exclusive: a range of 2 to 5 checks indices 2, 3 and 4, and an
             ' empty range returns False.
             For _i As Integer = _bottom To _top - 1
@@ -253,7 +253,7 @@ Namespace Groups
                 Return False
             End If
         End Function
-        Protected Function _add_undo_item(_item As IUndoRedo) As Object Implements BaseOM._add_undo_item
+        Protected Function _add_undo_item(_item As IUndoRedo) As Object Implements BaseOM._add_undo_item, Primitives.BaseOM._add_undo_item
             ' The tree view is read without a Nothing check; callers reach this only after
             ' _begin_undo has returned True.
             _obtain_tree_view()._RaiseNeedsUndoObject(Me)
@@ -312,7 +312,7 @@ Namespace Groups
         ''' Clears the prevent mark and turns undo on for the whole subtree, recursing through
         ''' child groups.
         ''' </summary>
-        Public Sub _force_undo_active()
+        Public Sub _force_undo_active() Implements Primitives.GroupOM._force_undo_active
             DirectCast(Me.TreeNode, element)._prevent_undo_active = False
             _source._undo_active = True
             _force_downstream_active()
@@ -341,7 +341,7 @@ Namespace Groups
                 _needs_redocument_figures = value
             End Set
         End Property
-        Public Sub _refresh()
+        Public Sub _refresh() Implements Primitives.GroupOM._refresh
             Dim _group As GroupOM
             ' Child groups are refreshed first; this group updates at most once, and the flag
             ' is cleared before Update so a re-entrant call does not repeat it.
@@ -379,7 +379,7 @@ Namespace Groups
             End Set
         End Property
         ''True if there is at least one downstream layer
-        Public Function _has_downstream_layer() As Boolean
+        Public Function _has_downstream_layer() As Boolean Implements Primitives.GroupOM._has_downstream_layer
             ' Guards against re-entry through nested groups; a re-entrant call returns False.
             If Not _searching_for_downstream_layer Then
                 _searching_for_downstream_layer = True
@@ -430,14 +430,14 @@ Namespace Groups
             End If
             _panel._owner = Me
         End Sub
-        Public Sub _add_panel(_panel As Object)
+        Public Sub _add_panel(_panel As Object) Implements Primitives.GroupOM._add_panel
             ' Undo is checked before the array is created or changed so the snapshot holds the
             ' previous panels.
             _check_undo_panels()
             Me._create_panels_array()
             Me._add_panel_internal(_panel)
         End Sub
-        Public Sub _remove_panel(_panel As Object)
+        Public Sub _remove_panel(_panel As Object) Implements Primitives.GroupOM._remove_panel
             _check_undo_panels()
             ' Expects the panel array to exist; Array.FindIndex rejects a Nothing array. A
             ' removed panel leaves a Nothing slot and the array keeps its length.
@@ -446,7 +446,7 @@ Namespace Groups
                 _panels(_index) = Nothing
             End If
         End Sub
-        Public Sub _clear_panels()
+        Public Sub _clear_panels() Implements Primitives.GroupOM._clear_panels
             _check_undo_panels()
             __panels = Nothing
         End Sub
@@ -466,17 +466,17 @@ Namespace Groups
                 Me.__panels_information = New PanelsInformation(value)
             End Set
         End Property
-        Public Overridable Sub ChangeContactDeviceLabelOrientationAt(_u As UInt32)
+        Public Overridable Sub ChangeContactDeviceLabelOrientationAt(_u As UInt32) Implements Primitives.CircuitOM.ChangeContactDeviceLabelOrientationAt
             _check_undo()
             Me.Source.ChangeContactDeviceLabelOrientationAt(_u)
         End Sub
-        Public Overridable Sub MoveContactDeviceLabelAt(_u As UInt32, _cursor_pos As gPoint)
+        Public Overridable Sub MoveContactDeviceLabelAt(_u As UInt32, _cursor_pos As gPoint) Implements Primitives.CircuitOM.MoveContactDeviceLabelAt
             _check_undo()
             Me.Source.MoveContactDeviceLabelAt(_u, _cursor_pos)
         End Sub
         ''Addgroupcoord must take in to account groups in the atoms
 
-        Public Class GroupReplaceUndoAction
+        Partial Public Class GroupReplaceUndoAction
             Inherits CompleteReplaceUndoAction
             Public _copy As BaseOM
             Public _original As GroupOM

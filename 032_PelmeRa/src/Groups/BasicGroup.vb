@@ -20,6 +20,9 @@ Namespace Groups
     <Serializable()>
     Public MustInherit Partial Class BasicGroup(Of SourceType As {Class, FeederOM, New})
         Implements GroupOM, CircuitOM, IEnumerable(Of gPoint), ISerializable, IUndoRedo, IUndoHistoryOwner
+        ' State used across this class's files and declared in none of them.
+        Private _b As Box
+
 
 #Region "Fields"
 
@@ -83,7 +86,7 @@ Namespace Groups
 
 #Region "Clone"
 
-        Public MustOverride Function clone() As ExposedOM
+        Public MustOverride Function clone() As ExposedOM Implements Primitives.ExposedOM.clone
 
 #End Region
 
@@ -161,7 +164,7 @@ Namespace Groups
         ''' handlers run, then switched back on at the end. When no root container is found, nothing
         ''' is refreshed at all.
         ''' </summary>
-        Public Sub RaiseRefreshAllDevicesCable(ByVal doCable As Boolean, ByVal doCPD As Boolean, ByVal doRCD As Boolean, ByVal doIncomerSC As Boolean, ByVal doIncomerEarth As Boolean, ByVal doIncomerIsolator As Boolean)
+        Public Sub RaiseRefreshAllDevicesCable(ByVal doCable As Boolean, ByVal doCPD As Boolean, ByVal doRCD As Boolean, ByVal doIncomerSC As Boolean, ByVal doIncomerEarth As Boolean, ByVal doIncomerIsolator As Boolean) Implements Primitives.CircuitOM.RaiseRefreshAllDevicesCable
 
             Dim _root_container = _obtain_root_container()
 
@@ -651,7 +654,7 @@ Namespace Groups
         ''' Not single-phase gives 3 ways and single-phase gives 1, matching the way count used when
         ''' colouring.
         ''' </summary>
-        Public Sub _number_and_phase(ByRef _num As Integer, ByRef _single_ph As Boolean) Implements PelmeRa.Primitives.CircuitOM._number_and_phase
+        Public Sub _number_and_phase(ByRef _num As Integer, ByRef _single_ph As Boolean) Implements PelmeRa.Primitives.CircuitOM._number_and_phase, Primitives.GroupOM._number_and_phase
 
             _single_ph = Me._single_ph()
 
@@ -671,7 +674,7 @@ Namespace Groups
 
 #Region "Preconnection"
 
-        Overridable Sub _preconnection() Implements CircuitOM._preconnection
+        Overridable Sub _preconnection() Implements CircuitOM._preconnection, Primitives.GroupOM._preconnection
 
         End Sub
 
@@ -808,7 +811,7 @@ Namespace Groups
 
 #Region "TransformerINV Orientation"
 
-        Function _has_any_device_out_of_orientation()
+        Function _has_any_device_out_of_orientation() Implements Primitives.CircuitOM._has_any_device_out_of_orientation
             Return Me.Internal._has_any_device_out_of_orientation
         End Function
 

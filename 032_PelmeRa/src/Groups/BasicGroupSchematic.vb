@@ -25,11 +25,11 @@ Namespace Groups
 
 #Region "CircuitOM routines"
         ' This routine depends on the type of containers, hence it is implmented by objects using schematics groups
-        Public Overridable Sub _add_to_upstream_group(ByVal _item As Object, Optional ByRef visited As List(Of Object) = Nothing)
+        Public Overridable Sub _add_to_upstream_group(ByVal _item As Object, Optional ByRef visited As List(Of Object) = Nothing) Implements Primitives.GroupOM._add_to_upstream_group
             ' 1.820.17 - no need for the collect project since you call add for figure only after cartesian is inited ...
         End Sub
 
-        Public Overridable Sub _RAddItem(ByVal item As Object, ByRef visited As List(Of Object))
+        Public Overridable Sub _RAddItem(ByVal item As Object, ByRef visited As List(Of Object)) Implements Primitives.GroupOM._RAddItem
         End Sub
 
         Protected Sub _handle_coord_and_floating(ByVal where As CircuitOM, ByVal index As UInteger)
@@ -65,7 +65,7 @@ Namespace Groups
         End Sub
 
         'Add items to the vdobjects    ???? runs everything from here on !!!!!
-        Public Sub doc_all(ByVal Doc As vdDocument)
+        Public Sub doc_all(ByVal Doc As vdDocument) Implements Primitives.GroupOM.doc_all
             For Each figure As CircuitOM In Atoms
                 figure.Document = Document                                                                          '1.6.9green
                 figure._do_preparations()           '  '  Call the _do_preparations on the figure
@@ -73,11 +73,11 @@ Namespace Groups
             Next
         End Sub
 
-        Public Overridable Sub _remove_to_upstream_group(ByVal _item As Object, ByRef visited As List(Of Object))
+        Public Overridable Sub _remove_to_upstream_group(ByVal _item As Object, ByRef visited As List(Of Object)) Implements Primitives.GroupOM._remove_to_upstream_group
             ' 1.820.17 - no need for the collect project since you call add for figure only after cartesian is inited ...
         End Sub
 
-        Public Overridable Sub _LRemoveItem(ByVal item As Object, ByRef visited As List(Of Object))
+        Public Overridable Sub _LRemoveItem(ByVal item As Object, ByRef visited As List(Of Object)) Implements Primitives.GroupOM._LRemoveItem
         End Sub
 
         Public Overridable Sub AddInternal(ByVal where As CircuitOM, ByVal idx As UInteger) Implements LayoutOM.AddInternal
@@ -113,13 +113,13 @@ Namespace Groups
             Return idx
         End Function
 
-        Public Sub _add_group_all_below() Implements CircuitOM._add_group_all_below
+        Public Sub _add_group_all_below() Implements CircuitOM._add_group_all_below, Primitives.GroupOM._add_group_all_below
             ' Floating groups are not registered in the root container tree, so they are neither
             ' added nor removed there.
             If Not Me.Floating Then _obtain_root_container()?._add_group_below(Me)
         End Sub
 
-        Public Sub _remove_group_all_below() Implements CircuitOM._remove_group_all_below
+        Public Sub _remove_group_all_below() Implements CircuitOM._remove_group_all_below, Primitives.GroupOM._remove_group_all_below
             If Not Me.Floating Then _obtain_root_container()?._remove_group_all_below(Me)
         End Sub
 
@@ -147,7 +147,7 @@ Namespace Groups
             _remove_as_supply_to_downstream_switchboards()
         End Sub
 
-        Public Sub _ROrder() Implements CircuitOM._ROrder
+        Public Sub _ROrder() Implements CircuitOM._ROrder, Primitives.GroupOM._ROrder
             _check_undo()
             _rorder_internal()
         End Sub
@@ -191,7 +191,7 @@ Namespace Groups
             _remove_internal(where, dispose, idx)
         End Sub
 
-        Sub RemoveConductors()
+        Sub RemoveConductors() Implements Primitives.CircuitOM.RemoveConductors
             _check_undo()
             Source.RemoveConductors()
         End Sub
@@ -200,7 +200,7 @@ Namespace Groups
 
 #Region "Execute - Cartesian"
 
-        Public Overridable Sub AddFigures() Implements CircuitOM.AddFigures
+        Public Overridable Sub AddFigures() Implements CircuitOM.AddFigures, Primitives.GroupOM.AddFigures
             If Not Me.Collapsed Then
                 ' During undo/redo the figure may already be in the model; adding it again would
                 ' put it in the entity list twice.
@@ -220,7 +220,7 @@ Namespace Groups
         ''' <summary>
         ''' Both arguments are ignored; the result always comes from Source.
         ''' </summary>
-        Public Overridable Function Reterminal(Optional ByVal _source As LayoutOM = Nothing, Optional ByRef index As UInteger = 0) As gPoint
+        Public Overridable Function Reterminal(Optional ByVal _source As LayoutOM = Nothing, Optional ByRef index As UInteger = 0) As gPoint Implements Primitives.CircuitOM.Reterminal
             Return Me.Source.Reterminal
         End Function
 
@@ -229,7 +229,7 @@ Namespace Groups
             Return Me.Source.Terminal               ' Terminal is the same for all of them
         End Function
 
-        Sub RemoveFigures()
+        Sub RemoveFigures() Implements Primitives.GroupOM.RemoveFigures
             ' During undo/redo a figure no longer in the model is not removed again.
             If RootContainer._UnderUndoRedo Then
                 Dim grp As vdFigure = Me.Internal
@@ -241,7 +241,7 @@ Namespace Groups
             Next
         End Sub
 
-        Public Sub RemoveFiguresNoDownstreamSections()
+        Public Sub RemoveFiguresNoDownstreamSections() Implements Primitives.GroupOM.RemoveFiguresNoDownstreamSections
 
             _check_undo()
             _source.RemoveFigure()
@@ -286,7 +286,7 @@ Namespace Groups
             End Get
         End Property
 
-        Public Overridable Sub Collapse(ByVal idx As UInteger)
+        Public Overridable Sub Collapse(ByVal idx As UInteger) Implements Primitives.GroupOM.Collapse
             _check_undo()
             Dim where As CircuitOM
             Dim where_as_group As GroupOM
@@ -303,7 +303,7 @@ Namespace Groups
             End If
         End Sub
 
-        Public Overridable Sub Expand(ByVal idx As UInteger)
+        Public Overridable Sub Expand(ByVal idx As UInteger) Implements Primitives.GroupOM.Expand
             _check_undo()
             Dim where As CircuitOM
             Dim where_as_group As GroupOM
@@ -325,7 +325,7 @@ Namespace Groups
             End If
         End Sub
 
-        Public Overridable Sub CollapseContainer(ByVal idx As UInteger)
+        Public Overridable Sub CollapseContainer(ByVal idx As UInteger) Implements Primitives.GroupOM.CollapseContainer
             _check_undo()
             Dim where As CircuitOM
             where = Atoms.Item(idx)
@@ -334,7 +334,7 @@ Namespace Groups
             If Not where Is Nothing Then Atoms.Collapse(idx)
         End Sub
 
-        Public Overridable Sub ExpandContainer(ByVal idx As UInteger)
+        Public Overridable Sub ExpandContainer(ByVal idx As UInteger) Implements Primitives.GroupOM.ExpandContainer
             _check_undo()
             Dim where As CircuitOM
             where = Atoms.Item(idx)
@@ -416,7 +416,7 @@ Namespace Groups
             End If
         End Function
 
-        Public Overridable Sub _add_to_layers_dictionary(ByVal _root_container As RootContainer, ByVal _layer As vdLayer) Implements CircuitOM._add_to_layers_dictionary
+        Public Overridable Sub _add_to_layers_dictionary(ByVal _root_container As RootContainer, ByVal _layer As vdLayer) Implements CircuitOM._add_to_layers_dictionary, Primitives.CircuitOM._add_to_layers_dictionary
             _root_container._add_to_layers_dictionary(Me, _layer)
         End Sub
 
@@ -481,7 +481,7 @@ Namespace Groups
 
 #Region "Position information"
 
-        Public Overridable Function _side(ByVal _index As UInteger) As FeederSide Implements CircuitOM._side
+        Public Overridable Function _side(ByVal _index As UInteger) As FeederSide Implements CircuitOM._side, Primitives.GroupOM._side
             Return FeederSide.One
         End Function
 
@@ -503,7 +503,7 @@ Namespace Groups
             Return Nothing
         End Function
 
-        Public Function _get_custom_way_label_from_node(ByVal node As element) As String Implements GroupOM._get_custom_way_label_from_node
+        Public Function _get_custom_way_label_from_node(ByVal node As element) As String Implements GroupOM._get_custom_way_label_from_node, Primitives.GroupOM._get_custom_way_label_from_node
             ' Internal must be a CustomFeeder; this cast sits outside the Try, so any other figure
             ' throws instead of returning Nothing.
             Dim _vdf As CustomFeeder = DirectCast(Me.Internal, CustomFeeder)

@@ -9,9 +9,14 @@ Namespace Groups
     ''' _modules entry is collapsed.
     ''' </summary>
     <Serializable>
-    Public Class Container(Of T As {Class, CircuitOM})
+    Partial Public Class Container(Of T As {Class, CircuitOM})
         Inherits BasicContainer(Of T)
         Implements IEnumerable(Of T)
+        ' State used across this class's files and declared in none of them.
+        Protected _count As Integer
+        Protected _modules As T()
+        Protected _store As T()
+
 
         ''' <summary>
         ''' Copies one slot from another container into a different index. The count is taken over
@@ -23,22 +28,6 @@ Namespace Groups
             Me._store(_new_index) = old._store(_old_index)
             Me._count = old._count
         End Sub
-        ''' <summary>
-        ''' Slots cycle through phases by index mod 3. For example, slot 4 gives S and slot 6 gives
-        ''' R.
-        ''' </summary>
-        Protected Shared Function _phase_from_index(ByVal index As UInt32) As Phase
-            Dim ph As Phase
-            Select Case index Mod 3
-                Case 0
-                    ph = Phase.R
-                Case 1
-                    ph = Phase.S
-                Case 2
-                    ph = Phase.T
-            End Select
-            Return ph
-        End Function
         Public Overrides Sub Clear()
             For i As Integer = 0 To Me.Length - 1
                 Me._modules(i) = Nothing
@@ -56,40 +45,6 @@ Namespace Groups
             Next
             For i As Integer = 0 To Me._modules.Length - 1
                 Me._modules(i) = _container._modules(i)
-            Next
-        End Sub
-
-        ''' <summary>
-        ''' InitializeFrom must run first because it allocates arrays of the source's length; _count
-        ''' is set only after that.
-        ''' </summary>
-        Protected Overridable Sub _Clone(_new_container As Container(Of T), _root_container As RootContainer)
-            _new_container.InitializeFrom(Me)
-            _new_container._count = Me._count
-            Dim cl, cl1 As CircuitOM
-
-            For i As Integer = 0 To _store.Length - 1
-                cl1 = _store(i)
-                If cl1 Is Nothing Then
-                    Continue For
-                End If
-                ' The root container's map ensures a circuit shared by several containers is
-                ' cloned once, so all the copies share the same clone.
-                If _root_container._copied_circuits.ContainsKey(cl1) Then
-                    _new_container._store(i) = _root_container._copied_circuits(cl1)
-                Else
-                    cl = cl1.clone_with_treenode
-                    _new_container._store(i) = cl
-                    _root_container._copied_circuits(cl1) = cl
-                End If
-            Next
-
-            ' Each expanded slot points at the same clone as its _store slot. Collapsed slots stay
-            ' empty, so the collapsed state carries over to the copy.
-            For i As Integer = 0 To _modules.Length - 1
-                If Me._modules(i) IsNot Nothing Then
-                    _new_container._modules(i) = _new_container._store(i)
-                End If
             Next
         End Sub
 
@@ -116,22 +71,6 @@ Namespace Groups
             Me._Clone(cl, root_container)
             Return DirectCast(cl, BasicContainer(Of T))
         End Function
-
-        ''' <summary>
-        ''' Yields a snapshot of the non-empty module slots. Collapsed and empty slots are skipped,
-        ''' and later changes to the container don't affect an enumeration already in progress.
-        ''' </summary>
-        Public Overrides Function GetEnumerator() As IEnumerator(Of T)
-            Return Array.FindAll(Me._modules, Function(x) x IsNot Nothing).ToList.GetEnumerator()
-        End Function
-        Public Overrides Function GetEnumerator_() As System.Collections.IEnumerator
-            Return Array.FindAll(Me._modules, Function(x) x IsNot Nothing).ToList.GetEnumerator()
-        End Function
-        Public Overrides ReadOnly Property Modules() As T()
-            Get
-                Return Array.FindAll(_modules, Function(x) x IsNot Nothing)
-            End Get
-        End Property
         ''' <summary>
         ''' Returns the internal array itself, nulls included. Writing into it bypasses _count and
         ''' the add and remove events.
@@ -141,69 +80,11 @@ Namespace Groups
                 Return _modules
             End Get
         End Property
-        Public Overrides ReadOnly Property Store() As T()
-            Get
-                Return Array.FindAll(_store, Function(x) x IsNot Nothing)
-            End Get
-        End Property
         Public Overrides ReadOnly Property ActualStore() As T()
             Get
                 Return _store
             End Get
         End Property
-        ''' <summary>
-        ''' Only the length is taken from cp; no entries are copied.
-        ''' </summary>
-        Public Sub New(cp As Container(Of T))
-            Me.New(cp.Length)
-            _connect_handlers()
-        End Sub
-
-        ''' <summary>
-        ''' Builds one half of a split. first takes the lower half and the other takes the rest.
-        ''' store must have at least as many entries as modules.
-        ''' </summary>
-        Public Sub New(modules As T(), store As T(), first As Boolean)
-            _count = 0
-            Dim total As Integer = modules.Length
-            ' Rounds up, so with 5 slots the first half gets slots 0 to 2 and the second gets
-            ' slots 3 to 4.
-            Dim half As Integer = CInt(Math.Ceiling(total / 2))
-            If first Then
-                _modules = CType(Array.CreateInstance(GetType(T), half), T())
-                _store = CType(Array.CreateInstance(GetType(T), half), T())
-                For i As Integer = 0 To half - 1
-                    _modules(i) = modules(i)
-                    _store(i) = store(i)
-                Next
-                _count = CType(_store.Where(Function(x) x IsNot Nothing).Count, UInteger)
-            Else
-                _modules = CType(Array.CreateInstance(GetType(T), total - half), T())
-                _store = CType(Array.CreateInstance(GetType(T), total - half), T())
-                For i As Integer = 0 To total - half - 1
-                    _modules(i) = modules(half + i)
-                    _store(i) = store(half + i)
-                Next
-                _count = CType(_store.Where(Function(x) x IsNot Nothing).Count, UInteger)
-            End If
-        End Sub
-        Public Sub New()
-            _count = 0
-            Defaults()
-            _connect_handlers()
-        End Sub
-        Public Sub New(ByVal initial_capacity As UInteger)
-            _count = 0
-            InitializeFrom(initial_capacity)
-            _connect_handlers()
-        End Sub
-        Public Overrides Sub InitializeFrom(cp As BasicContainer(Of T))
-            InitializeFrom(cp.Length)
-        End Sub
-        Protected Overridable Overloads Sub InitializeFrom(length As UInt32)
-            _modules = CType(Array.CreateInstance(GetType(T), length), T())
-            _reset_store()
-        End Sub
         Private Sub Defaults()
             _modules = CType(Array.CreateInstance(GetType(T), Me._default_capacity), T())
             _reset_store()
@@ -213,12 +94,6 @@ Namespace Groups
         ''' </summary>
         <System.Runtime.Serialization.OnDeserialized()> Public Sub _on_deserialized_callback(context As System.Runtime.Serialization.StreamingContext)
             _connect_handlers()
-        End Sub
-        Protected Overridable Sub _connect_handlers()
-            AddHandler Me.BeforeResized, AddressOf _BeforeResized
-        End Sub
-        Protected Overridable Sub _disconnect_handlers()
-            RemoveHandler Me.BeforeResized, AddressOf _BeforeResized
         End Sub
 
         ''' <summary>
@@ -233,22 +108,6 @@ Namespace Groups
             End Get
             Set(value As Boolean)
             End Set
-        End Property
-        ''' <summary>
-        ''' An empty slot reports not collapsed. Only a filled slot with no module is collapsed.
-        ''' </summary>
-        Public Overrides ReadOnly Property Collapsed(ByVal idx As Object) As Object
-            Get
-                If Me._store(idx) Is Nothing Then
-                    Return False
-                Else
-                    If Me._modules(idx) Is Nothing Then
-                        Return True
-                    Else
-                        Return False
-                    End If
-                End If
-            End Get
         End Property
         ''' <summary>
         ''' _store starts as a separate array with the same length and entries as _modules.
@@ -270,15 +129,6 @@ Namespace Groups
                 Return False
             End If
         End Function
-
-        ''' <summary>
-        ''' Recounted from _store on every call, independent of the _count field.
-        ''' </summary>
-        Public ReadOnly Property Count() As UInteger
-            Get
-                Return CType(Me._store.Where(Function(x) x IsNot Nothing).Count, UInteger)
-            End Get
-        End Property
         Public ReadOnly Property _ActualCount() As UInteger
             Get
                 Return Me._StoreCount
@@ -338,9 +188,6 @@ Namespace Groups
         Public Overrides Sub Expand(ByVal idx As UInteger)
             Me._modules(idx) = Me._store(idx)
         End Sub
-        Public Overrides Function _first_available_index(ph As Phase) As Integer
-            Return Me._first_available_index()
-        End Function
         ''' <summary>
         ''' Finds the first slot with no _store entry, so collapsed slots are skipped. When every
         ''' slot is full, it grows by one and searches again, which finds the new empty slot.
@@ -358,34 +205,6 @@ Namespace Groups
                 Return first
             End If
         End Function
-
-        ''' <summary>
-        ''' Sets the last element of each entry's coord to its slot index and keeps the other
-        ''' elements. For example, the entry in slot 3 gets 3.
-        ''' </summary>
-        Public Overrides Sub _reset_coords(Optional index As UInteger = 0, Optional top As Object = Nothing)
-
-            Dim offset As Integer = 0
-            Dim d As CircuitOM
-            Dim c As IntRef()
-            Dim _top As Integer
-            If Not top Is Nothing Then
-                _top = CInt(top)
-            Else
-                _top = Me._store.Length - 1
-            End If
-            ' top is inclusive and defaults to the last slot. Empty slots are skipped.
-            For i As Integer = index To _top
-                d = Me._store(i)
-                If d Is Nothing Then
-                    Continue For
-                Else
-                    c = CType(d.coord.Clone, IntRef())
-                    c(c.Length - 1)._val = i + offset
-                    d.coord = c
-                End If
-            Next
-        End Sub
         ''' <summary>
         ''' Works like _reset_coords but writes coord_no_order. It skips indexes past the end and
         ''' entries whose coord is empty.
@@ -567,9 +386,6 @@ Namespace Groups
                 End If
             End If
         End Sub
-        Public Overrides Function IndexOf(ByVal obj As T) As Integer
-            Return Array.IndexOf(Me._store, obj)
-        End Function
         Public Overrides Function ElementAt(idx As Integer) As T
             Return Me._store(idx)
         End Function

@@ -1,5 +1,4 @@
 Namespace Groups
-    <System.Serializable()> _
     Partial Public Class ContainerN(Of T As {Class, Primitives.CircuitOM}, ContainerType As {Container(Of T), New})
         Inherits BasicContainer(Of T)
 
@@ -7,9 +6,6 @@ Namespace Groups
             ' The list must exist before Initialize or any AddContainer call uses it.
             _containers = New List(Of ContainerType)
             Initialize()
-        End Sub
-
-        Public Sub Initialize()
         End Sub
 
         Public Overrides Sub InitializeFrom(ByVal cp As BasicContainer(Of T))
@@ -23,11 +19,6 @@ Namespace Groups
 
 #End Region
 
-        Public Overrides Sub Clear()
-            For Each _container As ContainerType In _containers
-                _container.Clear()
-            Next
-        End Sub
 #Region "Quick Clone"
 
 
@@ -63,58 +54,11 @@ Namespace Groups
                 End If
             End Get
         End Property
-
-
-        Public Overrides Function _available_index(ByVal idx As UInteger, ByVal phase As ElectricalOMCommon.Elements.Phase) As Boolean
-            Dim _container As ContainerType = Nothing
-            Dim _container_index As UInteger = 0
-            ContainerIndex(idx, _container, _container_index)
-            Return _container._available_index(idx, phase)
-        End Function
         Public Function _container_index_from_element_index(ByVal _index As UInteger) As UInteger
             Dim _container As ContainerType = Nothing
             Dim _container_index As UInteger = 0
             Return ContainerIndex(_index, _container, _container_index)
         End Function
-        ''' <summary>
-        ''' Make the containers same to Container
-        ''' </summary>
-        Public Sub CaptureDimensions(ByVal _from_container As ContainerN(Of T, ContainerType))
-            ' Adds one new container per source container, in source order, after any containers
-            ' already held. Existing ones are kept.
-            For Each _container As ContainerType In _from_container._containers
-                AddContainer()
-                _containers.Last._resize(_container.Length - 1)
-
-            Next
-        End Sub
-        Public Sub AddContainer(ByVal index As UInteger)
-            Dim _container As New ContainerType
-            _container._resize(_default_capacity)
-            HookHandlers(_container)
-            _containers.Insert(index, _container)
-            ' Containers after the insertion point now start at different global positions, so
-            ' their coordinates are reset. Nothing is reset when the new container is last.
-            For u As Integer = index + 1 To _containers.Count - 1
-                _reset_coords(u, Nothing)
-            Next
-        End Sub
-        Public Sub AddContainer()
-            Dim _container As New ContainerType
-            ' Every new sub-container starts at _default_capacity and is hooked, so its resizes
-            ' update this collection.
-            _container._resize(_default_capacity)
-            HookHandlers(_container)
-            _containers.Add(_container)
-        End Sub
-
-        Public Sub RemoveContainer(ByVal index As UInteger)
-            Dim _container As ContainerType = _containers.Item(index)
-            ' The handler is removed first, so the detached container no longer notifies this
-            ' collection. Containers after it move down one place.
-            RemoveHandlers(_container)
-            _containers.RemoveAt(index)
-        End Sub
 #Region "Shift up down"
         Public Overrides Sub _shift_down(ByVal index As UInteger, Optional ByVal reset_coords As Boolean = True)
             Throw New NotImplementedException()
@@ -130,59 +74,10 @@ Namespace Groups
         Public Overrides Sub _reset_coords_no_order(Optional ByVal index As UInteger = 0, Optional ByVal top As Object = Nothing)
             Throw New NotImplementedException()
         End Sub
-
-        ''' <summary>
-        ''' Only containers after the resized one change global positions, so coordinates are reset
-        ''' from the next index. If the sender is not in the list, IndexOf gives -1 and the reset
-        ''' starts at 0.
-        ''' </summary>
-        Public Sub _container_resized_handler(ByVal _new_size As UInteger, ByVal _container As Container(Of T))
-            Dim _index As Integer = _containers.IndexOf(_container)
-            _reset_coords(_index + 1)
-            _raise_resized(_new_size, _container)
-        End Sub
 #Region "Handlers for resize Coords"
-        'Do not remover those functions Compiler error
-        Private Function _container_resized_lambda() As ResizedEventHandler
-            Return AddressOf _container_resized_handler
-        End Function
 
 
 #End Region
-        Public Sub HookHandlers(ByVal container As ContainerType)
-            AddHandler container.Resized, _container_resized_lambda()
-
-        End Sub
-        Public Sub RemoveHandlers(ByVal container As ContainerType)
-            ' .NET delegates compare equal by target and method, so a fresh AddressOf delegate
-            ' removes the one added in HookHandlers.
-            RemoveHandler container.Resized, _container_resized_lambda()
-        End Sub
-        ''' <summary>
-        ''' Maps a global position to a sub-container by adding up lengths in list order. Returns
-        ''' the position inside that sub-container and sets _container and _number_container to it.
-        ''' With lengths 4 and 6, global 7 gives container 1 and local 3. Returns -1 when index is
-        ''' at or past the total length.
-        ''' </summary>
-        Public Function ContainerIndex(ByVal index As UInteger, ByRef _container As ContainerType,
-        Optional ByRef _number_container As UInteger = 0) As Integer
-            Dim x As UInteger = _containers.Count - 1
-            Dim _curr_ub, _prev_ub As UInteger
-            _number_container = 0
-
-            While _number_container <= x
-                _container = _containers(_number_container)
-                _curr_ub += _container.Length
-                ' _curr_ub already includes this container and _prev_ub does not, so index -
-                ' _prev_ub is local to this container.
-                If (index < _curr_ub) Then
-                    Return index - _prev_ub
-                End If
-                _prev_ub += _container.Length
-                _number_container += 1
-            End While
-            Return -1
-        End Function 'ContainerIndex
         Public Overrides ReadOnly Property Collapsed(ByVal idx As Object) As Object
             Get
                 Dim _container_index As UInteger = 0
@@ -249,25 +144,6 @@ Namespace Groups
             Dim _container As ContainerType = Nothing
             Dim _container_index As UInteger = 0
             Return _first_available_index(ph, _container, _container_index)
-        End Function
-        ''' <summary>
-        ''' Scans sub-containers in list order and takes the first slot that accepts the phase. The
-        ''' return value is global, and _container_index gets the local slot. With a first container
-        ''' of length 5, local slot 2 of the second container returns 7.
-        ''' </summary>
-        Public Function _first_available_index(ByVal ph As ElectricalOMCommon.Elements.Phase, ByRef _container As ContainerType, ByRef _container_index As UInteger) As Integer
-            Dim lb As Integer
-            Dim i As Integer
-            For Each _container In _containers
-                For i = 0 To _container.Length - 1
-                    If _container._available_index(i, ph) Then
-                        _container_index = i
-                        Return i + lb
-                    End If
-                Next
-                lb += _container.Length
-            Next
-            Return -1
         End Function
         Public Overrides Function Add(ByVal obj As T) As Integer
             ' These ByRef outputs are filled by _first_available_index. The insert uses the local
@@ -357,41 +233,9 @@ Namespace Groups
 
 #Region "Candidates for Inheriting"
 
-        ''' <summary>
-        ''' Returns the first match, searching sub-containers in list order, as a global index.
-        ''' _container_index receives the position inside the matching sub-container.
-        ''' </summary>
-        Public Function _index_of(ByVal obj As T, Optional ByRef _container As ContainerType = Nothing, Optional ByRef _container_index As UInteger = 0, Optional ByRef _number_container As UInteger = 0) As Integer
-            Dim x As UInteger = _containers.Count - 1
-            Dim index As Integer
-            Dim lb
-            _number_container = 0
-
-            While _number_container <= x
-                _container = _containers(_number_container)
-                index = _container.IndexOf(obj)
-                If index <> -1 Then
-                    _container_index = index
-                    Return (index + lb)
-                End If
-                ' lb accumulates the lengths of the sub-containers already searched and is the
-                ' global offset of the next one.
-                lb += _container.Length
-                _number_container += 1
-            End While
-            Return -1
-        End Function 'IndexOf
 #End Region
 #Region "Candidates for Overiding"
 
-        Public Overrides Sub _copy_fields(ByVal cp As BasicContainer(Of T))
-
-            Throw New NotImplementedException
-        End Sub
-
-        Public Overrides Function IndexOf(ByVal obj As T) As Integer
-            Return _index_of(obj)
-        End Function
 
         Public Overrides Function ElementAt(ByVal idx As Integer) As T
             Dim _container_index As UInteger = 0
@@ -403,35 +247,8 @@ Namespace Groups
                 Return _container.ElementAt(index)
             End If
         End Function
-
-        ''' <summary>
-        ''' Builds a snapshot list, so enumeration reflects contents at call time and is not
-        ''' affected by later changes to the sub-containers.
-        ''' </summary>
-        Public Overrides Function GetEnumerator() As System.Collections.Generic.IEnumerator(Of T)
-            Dim _tl As New List(Of T)
-            For Each _container As ContainerType In _containers
-                _tl.AddRange(_container)
-            Next
-            Return _tl.GetEnumerator
-        End Function
-
-        Public Overrides Function GetEnumerator_() As System.Collections.IEnumerator
-            Dim _tl As New List(Of T)
-            For Each _container As ContainerType In _containers
-                _tl.AddRange(_container.GetEnumerator_())
-            Next
-            Return _tl.GetEnumerator
-        End Function
 #End Region
 #Region "Container-level Resize"
-        ''' <summary>
-        ''' Resizes one sub-container chosen by its place in the list, not by a global position.
-        ''' </summary>
-        Public Overridable Overloads Sub _resize(ByVal container_index As UInteger, ByVal u As UInteger)
-            Dim _container As ContainerType = _containers(container_index)
-            _container._resize(u)
-        End Sub
         Public Overrides Sub _resize(ByVal u As UInteger)
             ' Only the last sub-container is resized. Earlier ones keep their lengths.
             Dim _container As ContainerType = _containers.Last
@@ -450,14 +267,6 @@ Namespace Groups
                     _l_ += _container.Length
                 Next
                 Return _l_
-            End Get
-        End Property
-
-
-        Public Overrides ReadOnly Property _ModulesCount() As UInteger
-            Get
-                ' Builds the full Modules array on every call.
-                Return Modules.Length
             End Get
         End Property
 

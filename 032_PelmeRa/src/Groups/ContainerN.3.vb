@@ -11,72 +11,13 @@ Namespace Groups
     ''' child adds its Length. With children of 6 and 12 slots, overall index 8 is slot 2 of the
     ''' second child.
     ''' </summary>
-    <Serializable()> Public Class ContainerN(Of T As {Class, CircuitOM}, ContainerType As {Container(Of T), New})
+    Partial Public Class ContainerN(Of T As {Class, CircuitOM}, ContainerType As {Container(Of T), New})
         Inherits BasicContainer(Of T)
 
-        ''' <summary>
-        ''' List order defines the overall numbering, so inserting or removing a child renumbers
-        ''' every later slot.
-        ''' </summary>
-        Private _containers As New List(Of ContainerType)
-
-        Public Overrides Sub _transfer_from(ByVal _old_container As BasicContainer(Of T), ByVal _old_index As UInteger, ByVal _new_index As UInteger)
-            Throw New NotImplementedException
-        End Sub
-
-        ''' <summary>
-        ''' Clears each child but keeps the children themselves in the list.
-        ''' </summary>
-        Public Overrides Sub Clear()
-            For Each ct In Me._containers
-                ct.Clear()
-            Next
-        End Sub
-
-
-        Public Overrides Sub QClone(_container As WaysContainer(Of T))
-            Throw New NotImplementedException
-        End Sub
-
-        Public Overrides Function ShallowCopy() As BasicContainer(Of T)
-            Throw New NotImplementedException
-        End Function
-
-        ''' <summary>
-        ''' Children are cloned one by one, in order, with the same root container.
-        ''' </summary>
-        Public Overrides Function Clone(ByVal root_container As RootContainer) As BasicContainer(Of T)
-            Dim cp As New ContainerN(Of T, ContainerType)
-            For Each c In Me._containers
-                cp._containers.Add(CType(c.Clone(root_container), ContainerType))
-            Next
-            Return cp
-        End Function
-
-        Public Sub New()
-            Me.Initialize()
-        End Sub
-        Public Sub Initialize()
-        End Sub
-
 #Region "InitializeFrom"
-        Public Overrides Sub InitializeFrom(ByVal cp As BasicContainer(Of T))
-            Throw New NotImplementedException
-        End Sub
 #End Region
 
 #Region "Containers-Positions-Paths Objects"
-        ''' <summary>
-        ''' For an index past the end, the getter falls through and returns False, the default
-        ''' Boolean.
-        ''' </summary>
-        Public Default ReadOnly Property Occupied(ByVal u As UInteger) As Boolean
-            Get
-                Dim container As ContainerType
-                Dim i As Int32 = Me.ContainerIndex(u, container)
-                If i <> -1 Then Return container(CUInt(i))
-            End Get
-        End Property
 
         ''' <summary>
         ''' Translates to the owning child's local index. An index past the end is reported as not
@@ -88,14 +29,6 @@ Namespace Groups
             Dim i As Int32 = Me.ContainerIndex(idx, the_cont, idx_)
             If i = -1 Then Return False
             Return the_cont._available_index(CUInt(i), phase)
-        End Function
-
-        ''' <summary>
-        ''' Returns the slot's position inside its child, as found by ContainerIndex, not the
-        ''' child's number.
-        ''' </summary>
-        Public Function _container_index_from_element_index(_index As UInt32) As UInt32
-            Return CUInt(Me.ContainerIndex(_index, Nothing))
         End Function
 
         ''' <summary>
@@ -138,23 +71,6 @@ Namespace Groups
             Dim c As ContainerType = Me._containers(CInt(index))
             Me.RemoveHandlers(c)
             Me._containers.RemoveAt(CInt(index))
-        End Sub
-
-
-        Public Overrides Sub _shift_down(ByVal index As UInteger, Optional ByVal reset_coords As Boolean = True)
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Overrides Sub _shift_up(ByVal index As UInteger, Optional ByVal reset_coords As Boolean = True)
-            Throw New NotImplementedException()
-        End Sub
-        Public Overrides Sub _reset_coords(Optional ByVal index As UInt32 = 0, Optional ByVal top As Object = Nothing)
-            Throw New NotImplementedException()
-        End Sub
-
-
-        Public Overrides Sub _reset_coords_no_order(Optional ByVal index As UInteger = 0, Optional ByVal top As Object = Nothing)
-            Throw New NotImplementedException()
         End Sub
 
 
@@ -209,50 +125,6 @@ Namespace Groups
 #End Region
 
 #Region "Get ""container"""
-        Public Overrides ReadOnly Property Collapsed(ByVal idx As Object) As Object
-            Get
-                Dim container As ContainerType
-                Dim i As Int32 = Me.ContainerIndex(CUInt(idx), container)
-                If i <> -1 Then Return container.Collapsed(i)
-            End Get
-        End Property
-
-        ''' <summary>
-        ''' Out-of-range reads return Nothing and out-of-range writes are dropped.
-        ''' </summary>
-        Public Overrides Property Item(ByVal idx As UInteger) As T
-            Get
-                Dim container As ContainerType
-                Dim i As Int32 = Me.ContainerIndex(idx, container)
-                If i <> -1 Then Return container.Item(CUInt(i))
-            End Get
-            Set(ByVal value As T)
-                Dim container As ContainerType
-                Dim i As Int32 = Me.ContainerIndex(idx, container)
-                If i <> -1 Then container.Item(CUInt(i)) = value
-            End Set
-        End Property
-
-        Public Overrides Sub Collapse(ByVal idx As UInteger)
-            Dim container As ContainerType
-            Dim i As Int32 = Me.ContainerIndex(idx, container)
-            If i <> -1 Then container.Collapse(CUInt(i))
-        End Sub
-        Public Overrides Sub Expand(ByVal idx As UInteger)
-            Dim container As ContainerType
-            Dim i As Int32 = Me.ContainerIndex(idx, container)
-            If i <> -1 Then container.Expand(CUInt(i))
-        End Sub
-
-        ''' <summary>
-        ''' First fit across the children in list order. Returns the overall index, or -1 when no
-        ''' slot fits.
-        ''' </summary>
-        Public Overrides Function _first_available_index(ByVal ph As Phase) As Int32
-            Dim _conatiner As ContainerType
-            Dim index As UInt32
-            Return Me._first_available_index(ph, _conatiner, index)
-        End Function
 
 
         ''' <summary>
@@ -273,70 +145,6 @@ Namespace Groups
             Next
             Return -1
         End Function
-
-        ''' <summary>
-        ''' The circuit's phase decides which slots fit. The add event gets the child and the local
-        ''' index, while the return value is the overall index. Throws when no child has a fitting
-        ''' slot; no child is grown here.
-        ''' </summary>
-        Public Overrides Function Add(ByVal obj As T) As Int32
-            Dim _container As ContainerType
-            Dim _container_index As UInt32
-            Dim i As Int32 = Me._first_available_index(obj.Phase, _container, _container_index)
-            If i = -1 Then Throw New Exception("There is no available way for this circuit.")
-            _container.Insert(_container_index, obj)
-            Me._raise_add(_container_index, obj, _container)
-            Return i
-        End Function
-
-        ''' <summary>
-        ''' An index past the end is ignored: nothing is inserted and no event is raised.
-        ''' </summary>
-        Public Overrides Sub Insert(ByVal idx As UInteger, ByVal obj As T)
-            Dim _container As ContainerType
-            Dim i As Int32 = Me.ContainerIndex(idx, _container)
-            If i <> -1 Then
-                _container.Insert(CUInt(i), obj)
-                Me._raise_add(CUInt(i), obj, _container)
-            End If
-        End Sub
-        Public Overrides Sub Q(ByVal idx As UInteger, ByVal obj As T)
-            Dim _container As ContainerType
-            Dim i As Int32 = Me.ContainerIndex(idx, _container)
-            If i <> -1 Then _container.Q(CUInt(i), obj)
-        End Sub
-        Public Overrides Sub NoQ(ByVal idx As UInteger)
-            Dim _container As ContainerType
-            Dim i As Int32 = Me.ContainerIndex(idx, _container)
-            If i <> -1 Then _container.NoQ(CUInt(i))
-        End Sub
-        Public Overrides Sub NoQWithoutCount(ByVal idx As UInteger)
-            Throw New NotImplementedException
-        End Sub
-
-        ''' <summary>
-        ''' Does nothing when obj is in no child. Otherwise the remove event gets the child-local
-        ''' index.
-        ''' </summary>
-        Public Overrides Sub Remove(ByVal obj As T)
-            Dim _container As ContainerType
-            Dim _container_index As UInt32
-            Dim i As Int32 = Me._index_of(obj, _container, _container_index)
-            If i <> -1 Then
-                _container.RemoveAt(_container_index)
-                Me._raise_remove(_container_index, obj, _container)
-            End If
-        End Sub
-        Public Overrides Sub RemoveAt(ByVal idx As UInteger)
-            Dim _container As ContainerType
-            Dim i As Int32 = Me.ContainerIndex(idx, _container)
-            If i <> -1 Then
-                ' Read before RemoveAt so the remove event can still carry the removed circuit.
-                Dim rem_obj As T = _container._store(i)
-                _container.RemoveAt(CUInt(i))
-                Me._raise_remove(CUInt(i), rem_obj, _container)
-            End If
-        End Sub
 
 #End Region
 
@@ -368,28 +176,6 @@ Namespace Groups
             Throw New NotImplementedException()
         End Sub
 
-
-        Public Overrides Function IndexOf(ByVal obj As T) As Int32
-            Return Me._index_of(obj)
-        End Function
-
-        Public Overrides Function ElementAt(ByVal idx As Integer) As T
-            Dim container As ContainerType
-            Dim i As Int32 = ContainerIndex(CUInt(idx), container)
-            If i <> -1 Then Return container.ElementAt(i)
-        End Function
-
-        ''' <summary>
-        ''' Enumerates a snapshot list, so changes to children during the loop do not affect it.
-        ''' </summary>
-        Public Overrides Function GetEnumerator() As IEnumerator(Of T)
-            Dim lst As New List(Of T)
-            For Each _container In _containers
-                lst.AddRange(CType(_container, IEnumerable(Of T)))
-            Next
-            Return lst.GetEnumerator
-        End Function
-
         Public Overrides Function GetEnumerator_() As IEnumerator
             Dim lst As New List(Of T)
             For Each _container In _containers
@@ -404,75 +190,11 @@ Namespace Groups
             container._resize(u)
         End Sub
         ''' <summary>
-        ''' Resizes only the last child; u refers to that child's own size, not the overall length.
-        ''' </summary>
-        Public Overrides Sub _resize(ByVal u As UInt32)
-            _containers.Last._resize(u)
-        End Sub
-
-        ''' <summary>
-        ''' Recomputed by summing the children on every call.
-        ''' </summary>
-        Public Overrides ReadOnly Property Length As UInt32
-            Get
-                Dim xx As UInteger
-                For Each cont In _containers
-                    xx += cont.Length
-                Next
-                Return xx
-            End Get
-        End Property
-        ''' <summary>
         ''' Builds the full Modules array just to count it.
         ''' </summary>
         Public Overrides ReadOnly Property _ModulesCount As UInt32
             Get
                 Return CUInt(Me.Modules.Length)
-            End Get
-        End Property
-
-        ''' <summary>
-        ''' This and the following array properties concatenate the children in list order into a
-        ''' new array. Writing into that array does not change any child.
-        ''' </summary>
-        Public Overrides ReadOnly Property Modules As T()
-            Get
-                Dim l As New List(Of T)
-                For Each c In Me._containers
-                    l.AddRange(c.Modules)
-                Next
-                Return l.ToArray
-            End Get
-        End Property
-
-        Public Overrides ReadOnly Property ActualModules As T()
-            Get
-                Dim l As New List(Of T)
-                For Each c In Me._containers
-                    l.AddRange(c.ActualModules)
-                Next
-                Return l.ToArray
-            End Get
-        End Property
-
-        Public Overrides ReadOnly Property Store As T()
-            Get
-                Dim l As New List(Of T)
-                For Each c In Me._containers
-                    l.AddRange(c.Store)
-                Next
-                Return l.ToArray
-            End Get
-        End Property
-
-
-        Public Overrides ReadOnly Property ActualStore As T()
-            Get
-                Dim l As New List(Of T)
-                For Each c In Me._containers
-                    l.AddRange(c.ActualStore)
-                Next
-                Return l.ToArray
             End Get
         End Property
 

@@ -8,7 +8,7 @@ Namespace Groups
 	''' Keeps an occupied flag per way alongside the store. The length is kept a multiple of three,
 	''' and a two-phase circuit takes a whole group of three ways.
 	''' </summary>
-	<Serializable()> Public Class WaysContainer(Of T As {Class, CircuitOM})
+	Partial Public Class WaysContainer(Of T As {Class, CircuitOM})
 		Inherits Container(Of T)
 		Implements _WaysContainer
 
@@ -47,83 +47,6 @@ Namespace Groups
 
 #Region " Clear, QClone, Clone, Shallow Copy "
 
-		' Summary:
-		'     Clear all the members and resets the container.
-		Public Overrides Sub Clear()
-
-			MyBase.Clear()
-
-			' The base clears the store first, then every flag up to Length is reset.
-			For i As Integer = 0 To Length - 1
-				_occupied(i) = False
-			Next 'i
-
-		End Sub 'Clear
-
-
-		' Summary:
-		'     Used to assign values of another instance without copy modules.
-		'     <remarks>The base implementation of the method copies the
-		'     members defined within this class.</remarks>
-		' Parameters:
-		'   _Container: Container to be assigned
-		Public Overrides Sub QClone(ByVal _container As WaysContainer(Of T))
-
-			MyBase.QClone(_container)
-
-			For i As Integer = 0 To _occupied.Length - 1
-				_occupied(i) = _container._occupied(i)
-			Next 'i
-
-		End Sub 'QClone
-
-
-		' Summary:
-		'     Used to clone a copy of the container
-		' Parameters:
-		'   root_container: The container's root container.
-		Protected Overridable Overloads Sub _Clone(ByVal _new_container As WaysContainer(Of T), ByVal _root_container As RootContainer)
-
-			_new_container.InitializeFrom(Me)
-
-			' Initialize the Internal _count.
-			_new_container._count = _count
-
-			Dim _crcirc, _ncrcirc As CircuitOM
-
-			' Copy all circuits.
-			For i As Integer = 0 To _store.Length - 1
-				_crcirc = _store(i)
-				If (_crcirc IsNot Nothing) Then
-					' _copied_circuits is keyed by the source circuit, so a circuit that appears
-					' in several containers under one root is cloned once and the copies share
-					' that one clone.
-					If (_root_container._copied_circuits.ContainsKey(_crcirc)) Then
-						' If a circuit module has already been copied return that copy rather than
-						' cloning the primitive itself
-						_new_container._store(i) = _root_container._copied_circuits(_crcirc)
-					Else
-						' Clone the circuit within the new container.
-						_ncrcirc = _crcirc.clone_with_treenode()
-						' copy it into the new container
-						_new_container._store(i) = _ncrcirc
-						' maintain the record
-						_root_container._copied_circuits(_crcirc) = _ncrcirc
-					End If
-				End If
-			Next 'i
-
-			' Points to the copied circuits
-			For i As Integer = 0 To _modules.Length - 1
-				' The new modules point at the new store entries, never at the original circuits.
-				If _modules(i) IsNot Nothing Then _new_container._modules(i) = _new_container._store(i)
-			Next 'i
-
-			For i As Integer = 0 To _occupied.Length - 1
-				_new_container._occupied(i) = _occupied(i)
-			Next 'i
-
-		End Sub 'Clone
 
 		Public Overrides Function Clone(ByVal root_container As RootContainer) As BasicContainer(Of T)
 
@@ -170,28 +93,12 @@ Namespace Groups
 		End Sub 'New
 
 
-		' Summary:
-		'     Creates new instance of WaysContainer
-		'     
-		Public Sub New()
-			Defaults()
-		End Sub 'New
-
-
 		Public Sub New(ByVal initial_capacity As UInteger)
 
 			MyBase.New(initial_capacity)
 			_reset_occupied()
 
 		End Sub
-
-
-		''' <summary>
-		''' One group of three ways.
-		''' </summary>
-		Protected Overrides Function _default_capacity() As UInteger
-			Return 3
-		End Function
 
 
 		' Summary:
@@ -223,14 +130,6 @@ Namespace Groups
 
 #Region " BeforeResized Handlers "
 
-		' Summary:
-		'     Unhooks the expand semi on resized container
-		Protected Sub _UnHookBeforeResizedHandler()
-			RemoveHandler Me.BeforeResized, AddressOf _BeforeResized
-		End Sub
-		Protected Overrides Sub _connect_handlers()
-			AddHandler Me.BeforeResized, AddressOf _BeforeResized
-		End Sub
 
 #End Region
 
@@ -240,7 +139,7 @@ Namespace Groups
 		''' Rebuilds all flags from _store. A two-phase circuit marks its own way and the next two,
 		''' and the loop skips past them so those spanned ways are not reset to False.
 		''' </summary>
-		Public Sub _reset_occupied()
+		Public Sub _reset_occupied() Implements _WaysContainer._reset_occupied
 			_occupied = CType(CType(Array.CreateInstance(GetType(Boolean), New Long() {Length}), Object), Boolean())
 			For i As Integer = 0 To Length - 1
 				Dim _obj As CircuitOM = CType(_store(i), CircuitOM)
@@ -365,118 +264,12 @@ Namespace Groups
 			End Select
 		End Sub
 
-		Public Overrides Function _first_available_index(ByVal phase As ElectricalOMCommon.Elements.Phase) As Integer
-
-			Dim found As Boolean = False
-			Dim index As UInteger
-			For i As Integer = 0 To Length - 1
-				If _available_index(i, phase) Then
-					found = True
-					index = i
-					Exit For
-				End If
-			Next 'i
-
-			If Not found Then
-
-				' Resize the Container
-				Try
-					' Grows by one group of three ways and searches again. The recursion ends once
-					' the new ways offer room.
-					_resize(Length + 3)
-				Catch ex As Exception
-					Throw ex
-				End Try
-				Return _first_available_index(phase)
-			Else
-				Return index
-			End If
-
-		End Function
-
-		Public Overrides Sub _shift_up(ByVal index As UInteger, Optional ByVal reset_coords As Boolean = True)
-
-			Dim _length As UInteger = CUInt(_store.Length)
-			' If any of the last three ways holds a circuit, the container grows first so shifting
-			' loses nothing. Length 6 grows to 9 after BeforeResized rounding.
-			If (_store(_length - 1) IsNot Nothing) Or (_store(_length - 2) IsNot Nothing) Or (_store(_length - 3) IsNot Nothing) Then
-				_resize(_store.Length + 2)
-			End If
-
-			' Store, modules and flags are shifted with the same arguments so their indexes stay
-			' aligned.
-			Arrays._shift_ways_up(_store, index, Nothing)
-			Arrays._shift_ways_up(_modules, index, Nothing)
-			Arrays._shift_ways_up(_occupied, index, Nothing)
-
-			If (reset_coords) Then _reset_coords(index + 3, Nothing)
-		End Sub
-
 		Public Overrides Sub _shift_down(ByVal index As UInteger, Optional ByVal reset_coords As Boolean = True)
 			Arrays._shift_ways_down(_store, CUInt(_store.Length), index)
 			Arrays._shift_ways_down(_modules, CUInt(_modules.Length), index)
 			Arrays._shift_ways_down(_occupied, CUInt(_occupied.Length), index)
 
 			If (reset_coords) Then _reset_coords(index, Nothing)
-		End Sub
-
-		Public Overrides Sub _resize(ByVal u As UInteger)
-
-			' Callers pass a length; it becomes a last index before BeforeResized handlers may
-			' enlarge it, so ReDim gets the rounded bound, e.g. _resize(8) gives u=7, rounded to
-			' 8, which is 9 ways.
-			If (u > 0) Then u -= 1
-			_raise_before_resized(u)
-
-			'18/8/05 : Fix
-			Try
-				ReDim Preserve _modules(u)
-				ReDim Preserve _store(u)
-				' The flags are rebuilt from the store at the new length instead of being
-				' preserved, so ways spanned by a two-phase circuit are marked again.
-				_reset_occupied()
-			Catch ex As Exception
-				Throw ex
-			End Try
-			' The count is taken from the store again, since resizing can drop circuits when
-			' shrinking.
-			_count = Store.Count
-			_raise_resized(u + 1)
-
-		End Sub
-
-		Public Overrides Function Add(ByVal obj As T) As Integer
-
-			Add = -1
-			Try
-				Add = _first_available_index(obj.Phase)
-				_modules(Add) = obj
-				_store(Add) = obj
-				_add_occupied(Add, obj.Phase)
-				_raise_add(Add, obj)
-			Catch ex As Exception
-				Throw ex
-			End Try
-			' Only reached when no exception was thrown, so a failed add leaves _count unchanged.
-			_count += 1
-
-		End Function
-
-		Public Overrides Sub Insert(ByVal idx As UInteger, ByVal obj As T)
-
-			Try
-				' idx + 3 - idx Mod 3 is the next multiple of three above idx (Mod binds before +
-				' and -), e.g. idx 7 gives 9 ways and idx 6 gives 9, so idx always fits.
-				If idx >= Length Then _resize(idx + 3 - idx Mod 3)
-				_modules(idx) = obj
-				_store(idx) = obj
-				_add_occupied(idx, obj.Phase)
-				_raise_add(idx, obj)
-			Catch ex As Exception
-				Throw ex
-			End Try
-			_count += 1
-
 		End Sub
 
 		''' <summary>
@@ -517,46 +310,6 @@ Namespace Groups
 				_remove_occupied(idx, _phase_to_remove)
 			End If
 		End Sub
-		Public Overrides Sub Remove(ByVal obj As T)
-
-			Try
-				Dim _index_to_delete As Integer = Array.IndexOf(_store, obj)
-				' Only the first match is removed. An object not found returns without an event or
-				' a count change.
-				If _index_to_delete = -1 Then Exit Sub
-				_modules(_index_to_delete) = Nothing
-				_store(_index_to_delete) = Nothing
-				_remove_occupied(_index_to_delete, obj.Phase)
-				_raise_remove(_index_to_delete, obj)
-			Catch ex As Exception
-				Throw ex
-			End Try
-			If _count > 0 Then _count -= 1
-
-		End Sub
-
-		Public Overrides Sub RemoveAt(ByVal idx As UInteger)
-
-			Dim orig As Object
-			Try
-				orig = _store(idx)
-				_modules(idx) = Nothing
-				_store(idx) = Nothing
-				' The flag of idx is cleared even when the way is empty, e.g. a way spanned by a
-				' two-phase circuit.
-				_occupied(idx) = False
-				_raise_remove(idx, orig)
-				If (orig IsNot Nothing) Then
-					_remove_occupied(idx, orig.Phase)
-				End If
-
-			Catch ex As Exception
-				Throw ex
-			End Try
-
-			If orig IsNot Nothing AndAlso _count > 0 Then _count -= 1
-
-		End Sub
 
 #End Region
 
@@ -567,8 +320,8 @@ Namespace Groups
 	''' <summary>
 	''' Differs from WaysContainer only in that Clone and ShallowCopy return this type.
 	''' </summary>
-	<Serializable()>
-	Public Class WaysContainerST3(Of T As {Class, CircuitOM})
+	
+	Partial Public Class WaysContainerST3(Of T As {Class, CircuitOM})
 		Inherits WaysContainer(Of T)
 
 #Region " Clone "
@@ -614,10 +367,6 @@ Namespace Groups
 			MyBase.New(initial_capacity)
 		End Sub
 
-		Protected Overrides Function _default_capacity() As UInteger
-			Return 3
-		End Function
-
 #End Region
 
 #Region " ShallowCopy "
@@ -635,8 +384,8 @@ Namespace Groups
 	''' <summary>
 	''' Splits its slots into a first and a second half that shift together.
 	''' </summary>
-	<Serializable()>
-	Public Class ContainerPair(Of T As {Class, CircuitOM})
+	
+	Partial Public Class ContainerPair(Of T As {Class, CircuitOM})
 		Inherits Container(Of T)
 		Implements _ContainerPair
 
@@ -665,70 +414,15 @@ Namespace Groups
 #End Region
 
 #Region " Constructors & Initialization "
-		' Summary:
-		'     Creates new instance of BasicContainer and InitializeFrom the values of the
-		'     <paramref name="cp" />. With respect to the generic type of the Container.
-		' Parameters:
-		'   cp: the Container to InitializeFrom
-		Public Sub New(ByVal cp As Container(Of T))
-			MyBase.New(cp)
-		End Sub
-
-		Public Sub New(ByVal modules() As T, ByVal store() As T, ByVal first As Boolean)
-			MyBase.New(modules, store, first)
-		End Sub
-
-		Public Sub New()
-			MyBase.New()
-		End Sub
-
-		Public Sub New(ByVal initial_capacity As UInteger)
-
-			MyBase.New(initial_capacity)
-
-		End Sub
-
-		''' <summary>
-		''' Two ways per half.
-		''' </summary>
-		Protected Overrides Function _default_capacity() As UInteger
-			Return 4
-		End Function
 
 #End Region
 
 #Region " First / Second Half "
 
-		''' <summary>
-		''' Each call builds a new Container over this pair's arrays. True selects the first half.
-		''' </summary>
-		Public Function FirstHalf() As Container(Of T)
-			'is critical public to be new instance. Internal functions can be public or private and updated accordingly
-			Return New Container(Of T)(_modules, _store, True)
-		End Function
-		Public Function SecondHalf() As Container(Of T)
-			Return New Container(Of T)(_modules, _store, False)
-		End Function
-		Public Function HalfLength() As UInteger
-			' Rounds up, e.g. 5 ways give a first half of 3 and a second half of 2.
-			Return CUInt(System.Math.Ceiling(_modules.Length / 2))
-		End Function
-		Public Function SecondLength() As UInteger
-			Return Length - HalfLength()
-		End Function
 
 #End Region
 
 #Region " BeforeResized "
-		''' <summary>
-		''' Keeps the length even so both halves are equal: u=4 (5 ways) becomes u=5 (6 ways).
-		''' </summary>
-		Protected Overrides Sub _BeforeResized(ByRef u As UInteger)
-			If (u + 1) Mod 2 <> 0 Then u += 1
-		End Sub
-
-		Private Sub _AfterResizedRestoreHalves(ByVal u As UInteger, ByVal _container As Container(Of T))
-		End Sub
 
 		Public Overrides Sub _shift_up(ByVal index As UInteger, Optional ByVal reset_coords As Boolean = True)
 

@@ -10,5 +10,6 @@ Public Interface _ContainerPair
 End Interface
 Public Interface _WaysContainer
     Sub _reset_occupied()
+    Default Property Occupied(ByVal u As UInteger) As Boolean
 End Interface
 End Namespace

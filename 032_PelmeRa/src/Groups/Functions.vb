@@ -1,4 +1,4 @@
-Imports ElectricalOMCommon.DistributionBoard
+Imports ElectricalOMCommon.db
 Imports ElectricalOMCommon.Elements
 Imports ElectricalOMCommon.Undo
 Imports PelmeRa.Attributes

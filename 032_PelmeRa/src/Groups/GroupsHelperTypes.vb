@@ -1,5 +1,5 @@
 Imports System.Runtime.Serialization
-Imports ElectricalOMCommon.DistributionBoard
+Imports ElectricalOMCommon.db
 Imports ElectricalOMCommon.Undo
 Imports PelmeRa.Elements
 Imports PelmeRa.Primitives

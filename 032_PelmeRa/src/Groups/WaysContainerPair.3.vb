@@ -10,7 +10,7 @@ Namespace Groups
     ''' second half. Row r of the first half faces index r + HalfLength, so shifts move both halves
     ''' together to keep that pairing.
     ''' </summary>
-    <Serializable()> Public Class WaysContainerPair(Of T As {Class, CircuitOM})
+    Partial Public Class WaysContainerPair(Of T As {Class, CircuitOM})
 
         Inherits WaysContainer(Of T)
         Implements _ContainerPair
@@ -21,7 +21,7 @@ Namespace Groups
         End Function
 
 #Region "Clone"
-        Public Overrides Function Clone(root_container As Groups.RootContainer) As BasicContainer(Of T)
+        Public Overrides Function Clone(root_container As RootContainer) As BasicContainer(Of T)
             Dim new_cont As New WaysContainerPair(Of T)            '' Initialize the new containerWays
             MyBase._Clone(new_cont, root_container)
             Return new_cont
@@ -53,14 +53,6 @@ Namespace Groups
 
                                End Sub
         End Sub
-        Sub New()
-            _before_resized = Sub()
-
-                              End Sub
-            _prestore_halves = Sub()
-
-                               End Sub
-        End Sub
         Sub New(ByVal initial_capacity As UInt32)
             MyBase.New(initial_capacity)
             _before_resized = Sub()
@@ -79,65 +71,7 @@ Namespace Groups
             Return 6
         End Function
 
-        ''' <summary>
-        ''' Both halves get the same _modules and _store. True selects the first half and False the
-        ''' second.
-        ''' </summary>
-        Public Function FirstHalf() As Container(Of T)
-            Return New Container(Of T)(_modules, _store, True)
-        End Function
-
-        Public Function SecondHalf() As Container(Of T)
-            Return New Container(Of T)(_modules, _store, False)
-        End Function
-
-        ''' <summary>
-        ''' This rounds up, so an odd count gives the extra slot to the first half: 7 slots split
-        ''' into 4 and 3.
-        ''' </summary>
-        Public Function HalfLength() As UInteger
-            Return CUInt(Math.Ceiling(_modules.Length / 2))
-        End Function
-
-        Public Function SecondLength() As UInteger
-            Return Me.Length - HalfLength()
-        End Function
-
 #Region "Transform Methods"
-        ''' <summary>
-        ''' u is the requested last index, so the new length is u + 1. Unless that length is a
-        ''' multiple of 6, it is raised to the next multiple, which keeps both halves equal and each
-        ''' a multiple of 3. For example, u = 7 asks for 8 slots and becomes 11 (12 slots), while u
-        ''' = 11 stays.
-        ''' </summary>
-        Protected Overrides Sub _BeforeResized(ByRef u As UInteger)
-            Dim new_length As Long = u + 1
-            If Not (new_length Mod 2 = 0 And new_length Mod 3 = 0) Then
-                Dim pattern As UInteger = 6
-                While pattern < new_length
-                    pattern += 6
-                End While
-                u = CUInt(pattern - 1)
-            End If
-        End Sub
-
-        ''' <summary>
-        ''' This is added after the base handlers and removed the same way in _disconnect_handlers.
-        ''' The two must stay paired, because a second AddHandler attaches the handler twice.
-        ''' </summary>
-        Protected Overrides Sub _connect_handlers()
-            MyBase._connect_handlers()
-            AddHandler Resized, AddressOf _AfterResizedRestoreHalves
-        End Sub
-
-        Protected Overrides Sub _disconnect_handlers()
-            MyBase._disconnect_handlers()
-            RemoveHandler Resized, AddressOf _AfterResizedRestoreHalves
-        End Sub
-
-        Private Sub _AfterResizedRestoreHalves(ByVal u As UInteger, ByVal _container As Container(Of T))
-
-        End Sub
 #End Region
 
 #Region "Move elements Up, Down, Left, Right"
@@ -233,41 +167,6 @@ Namespace Groups
         End Sub
 #End Region
 
-        ''' <summary>
-        ''' A slot is free when it is in range and unoccupied. Three-phase circuits also need a
-        ''' start that is a multiple of 3, two free slots after it, and all three slots in one half.
-        ''' With 12 slots (half 6), starts 0, 3, 6 and 9 can qualify.
-        ''' </summary>
-        Public Overrides Function _available_index(ByVal idx As UInteger, ByVal phase As Phase) As Boolean
-            Dim ID As Phase
-            ID = Container(Of T)._phase_from_index(idx)
-            Dim Len As UInteger = Me.Length(), hrlen As UInteger = Me.HalfLength()
-
-            If idx > Len - 1 Then Return False
-
-
-            If _occupied(idx) Then Return False
-
-            Select Case phase
-                Case Phase._S1, Phase._S2, Phase._S3
-                    phase = ID
-                Case Phase._S123, Phase._S123N, Phase._S123PE, Phase._S123NPE
-                    If (idx + 2) >= Len Then
-                        Return False
-                    End If
-
-                    ' And binds tighter than Or, so the last clause reads as all three slots in
-                    ' the first half or all three in the second.
-                    If Not (idx Mod 3 = 0 And
-                            Not _occupied(idx + 1) And
-                            Not _occupied(idx + 2) And
-                            (idx < hrlen And (idx + 1) < hrlen And (idx + 2) < hrlen Or
-                             idx >= hrlen And (idx + 1) >= hrlen And (idx + 2) >= hrlen)) Then
-                        Return False
-                    End If
-            End Select
-            Return True
-        End Function
 
 
         ''' <summary>
@@ -295,13 +194,6 @@ Namespace Groups
             Else
                 Return CInt(the_index)
             End If
-        End Function
-
-        Public Function First() As Object
-            Return Me.FirstHalf
-        End Function
-        Public Function Second() As Object
-            Return Me.SecondHalf
         End Function
     End Class
 End Namespace

@@ -118,26 +118,26 @@ Namespace Groups
 #End Region
 #End Region
 
-        Public Overridable Sub LayoutDependentReceiver(_r As Relative)
+        Public Overridable Sub LayoutDependentReceiver(_r As Relative) Implements Primitives.CircuitOM.LayoutDependentReceiver
             _check_undo()
             Me.Source.LayoutDependentReceiver(_r)
         End Sub
-        Public Overridable Sub LayoutDependentFigure(_r As Relative)
+        Public Overridable Sub LayoutDependentFigure(_r As Relative) Implements Primitives.CircuitOM.LayoutDependentFigure
             _check_undo()
             Me.Source.LayoutDependentFigure(_r)
         End Sub
-        Public Sub LayoutDependentContacts(_r As Relative)
+        Public Sub LayoutDependentContacts(_r As Relative) Implements Primitives.CircuitOM.LayoutDependentContacts
             _check_undo()
             Me.Source.LayoutDependentContacts(_r)
         End Sub
-        Public Overridable Function _terminal_orientation() As Type
+        Public Overridable Function _terminal_orientation() As Type Implements Primitives.CircuitOM._terminal_orientation
             Return Me.Source._terminal_orientation()
         End Function
         ''' <summary>
         ''' Any of the three boxes may be Nothing; only the existing ones are transformed, after
         ''' their undo state has been recorded.
         ''' </summary>
-        Public Overridable Sub _transform_boxes(M As Matrix)
+        Public Overridable Sub _transform_boxes(M As Matrix) Implements Primitives.GroupOM._transform_boxes
             _check_undo_groupboxes()
             Dim ro As RootContainer = _obtain_root_container()
 
@@ -175,17 +175,17 @@ Namespace Groups
             Me.Source._recreate_db_labels()
             Me.Update()
         End Sub
-        Sub _show_disconnected_label()
+        Sub _show_disconnected_label() Implements Primitives.GroupOM._show_disconnected_label
             _check_undo()
             Me.Internal._show_disconnected_label()
             Me.Update()
         End Sub
-        Sub _hide_disconnected_label()
+        Sub _hide_disconnected_label() Implements Primitives.GroupOM._hide_disconnected_label
             _check_undo()
             Me.Internal._hide_disconnected_label()
             Me.update()
         End Sub
-        Public Sub _untethered_entities(ByRef _vdEntities As List(Of MiviTro.Professional.vdPrimaries.vdFigure)) Implements CircuitOM._untethered_entities
+        Public Sub _untethered_entities(ByRef _vdEntities As List(Of MiviTro.Professional.vdPrimaries.vdFigure)) Implements CircuitOM._untethered_entities, Primitives.GroupOM._untethered_entities
 
             ' Child layouts are walked recursively, so this flag stops a group from being entered
             ' again while it is already collecting; a repeated visit returns without adding
@@ -217,13 +217,13 @@ Namespace Groups
         ''' <summary>
         ''' The figure is stored only when a new undo step could be opened.
         ''' </summary>
-        Public Overridable Sub _force_undo_history() Implements Undo.IUndoHistoryOwner._force_undo_history
+        Public Overridable Sub _force_undo_history() Implements Undo.IUndoHistoryOwner._force_undo_history, Primitives.CircuitOM._force_undo_history
 
             If Me._begin_undo() Then
                 Me._store_figure_for_undo()
             End If
         End Sub
-        Public Overridable Sub _post_reorientation(ByVal M As Matrix)
+        Public Overridable Sub _post_reorientation(ByVal M As Matrix) Implements Primitives.CircuitOM._post_reorientation
             ' The base implementation forwards to children only, and never to Source.
             For i As Integer = 0 To Me.Atoms.Length - 1
                 Dim at As CircuitOM = Me.Atoms(i)
@@ -253,7 +253,7 @@ Namespace Groups
                 End If
             Next
         End Sub
-        Public Overridable Sub _reorientation(ByVal M As Matrix, ByRef items As List(Of vdFigure)) Implements CircuitOM._reorientation
+        Public Overridable Sub _reorientation(ByVal M As Matrix, ByRef items As List(Of vdFigure)) Implements CircuitOM._reorientation, Primitives.CircuitOM._reorientation
             _check_undo_ecs_matrix()
             Me._obtain_root_container()
             Dim at As CircuitOM
@@ -352,21 +352,21 @@ Namespace Groups
             Next
 
         End Sub
-        Public Overridable Sub _db_description_change_internal(_description As String, _eindex As UInt32, _eside As FeederSide)
+        Public Overridable Sub _db_description_change_internal(_description As String, _eindex As UInt32, _eside As FeederSide) Implements Primitives.GroupOM._db_description_change_internal
             _check_undo()
             Me.Internal._db_description_change(_description, _eindex, _eside)
         End Sub
         Protected Overridable Sub _post_db_description_change()
 
         End Sub
-        Public Overridable Sub _db_cable_change_internal(_description As String, _incomer_block As String, _eindex As UInt32, _eside As FeederSide)
+        Public Overridable Sub _db_cable_change_internal(_description As String, _incomer_block As String, _eindex As UInt32, _eside As FeederSide) Implements Primitives.GroupOM._db_cable_change_internal
             _check_undo()
             Me.Internal._db_cable_change(_description, _incomer_block, _eindex, _eside)
         End Sub
         Protected Overridable Sub _post_db_cable_change()
 
         End Sub
-        Public Overridable Sub _db_description_change(_db As CircuitOM)
+        Public Overridable Sub _db_description_change(_db As CircuitOM) Implements Primitives.GroupOM._db_description_change
             _check_undo()
             Dim s As SwitchBoardOM = TryCast(_db, SwitchBoardOM)
             Dim e As element = _db.TreeNode

@@ -592,7 +592,6 @@ Namespace Layouts
             Private Const _route_lead As Double = 1.5
             Private Const _route_clearance As Double = 1.2
             Private Const _tie_clearance As Double = 2.5
-            Private Const _tie_step As Double = 1.25
 #End Region
 
 #Region "Properties depending on direction of drawing preferences"

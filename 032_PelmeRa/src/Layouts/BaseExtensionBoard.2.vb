@@ -9,10 +9,10 @@ Imports PelmeRa.Groups
 
 Imports System.Runtime.Serialization
 Imports MiviTro.Geometry
-Imports Algo
+Imports PelmeRa.Layouts.Algo
 
 Namespace Layouts
-    <Serializable>
+    
     Partial Public Class BaseExtensionBoard(Of SourceType As {New, FeederOM, Class}, ContainerType As {New, BasicContainer(Of CircuitOM)})
         Inherits DynamicExtendedSourceToGroup(Of SourceType, ContainerType)
         Implements ExtensionBoardOM
@@ -33,11 +33,6 @@ Namespace Layouts
             End If
         End Sub
 
-        Protected Sub _regrow_parent()
-            Dim _g = _effective_group()
-            If Not TypeOf _g Is SingleSourceOM Then _g.Regrow()
-        End Sub
-
         Protected Sub _remove_conductors()
             Me.DeleteConductors()
         End Sub
@@ -48,10 +43,6 @@ Namespace Layouts
         Protected Overrides Sub _handle_orientation_for_presentation_mode()
             If Me.__acting_extension Then Return
             MyBase._handle_orientation_for_presentation_mode()
-        End Sub
-
-        Protected Overridable Sub _remove_extension_cable_parent()
-
         End Sub
 
         ''' <summary>
@@ -80,7 +71,7 @@ Namespace Layouts
         ''' Going through the _acting_extension setter records an undo step whenever the value
         ''' really changes.
         ''' </summary>
-        Protected Overridable Sub _apply_fields_normal_layout() Implements ExtensionBoardOM._apply_fields_normal_layout
+        Protected Overridable Sub _apply_fields_normal_layout() Implements ExtensionBoardOM._apply_fields_normal_layout, Primitives.ExtensionBoardOM._apply_fields_normal_layout
 
             Me.__force_normal_layout = True
             Me._acting_extension = False
@@ -115,22 +106,6 @@ Namespace Layouts
             Me.IsManualMode = False
             Me._regrow_parent()
             Me._force_normal_layout_post_op()
-
-        End Sub
-
-        ''' <summary>
-        ''' The board is retethered before switching, so the parent can take over its layout.
-        ''' </summary>
-        Public Overridable Sub _force_extension_layout()
-
-            If Untethered Then Untethered = False
-            Me._force_extension_layout_internal()
-
-        End Sub
-
-        Public Overridable Sub _force_normal_layout()
-
-            Me._force_normal_layout_internal()
 
         End Sub
 
@@ -217,12 +192,6 @@ Namespace Layouts
 
         End Sub
 
-        Public Sub New(ByVal source_kind As String, ByVal _T1 As Relative)
-
-            MyBase.New(source_kind, _T1)
-
-        End Sub
-
         ''' <summary>
         ''' Skipped while copying. In extension mode, a layout added under this board is wired to
         ''' the upstream db, which is the first non-extension ancestor. This only happens when that
@@ -286,32 +255,6 @@ Namespace Layouts
 
         End Sub
 
-        Public Overrides Sub LayoutFinalCircuit(ByVal circuit As CircuitOM, Optional ByVal _handle_adjustment As Boolean = True)
-
-            ' In compacted mode, circuits that are not forced to display are skipped in both
-            ' modes.
-            If CompactedMode Then
-                If Not circuit._forced_display Then Return
-            End If
-            If Me._acting_extension Then
-                Me.Update()
-                ' DirectCast passes Nothing through but throws when the group is not an
-                ' ExtendableOM.
-                Dim _g = DirectCast(Me._effective_group(), ExtendableOM)
-                If _g IsNot Nothing Then
-                    Dim _index = Me._effective_group()._index_of_incl(Me)
-                    _g.LayoutFinalCircuitFromExtensionBoard(circuit,
-                                                            Me.Atoms.IndexOf(circuit),
-                                                            Me,
-                                                            _index,
-                                                            True)
-                End If
-            Else
-                MyBase.LayoutFinalCircuit(circuit, _handle_adjustment)
-            End If
-
-        End Sub
-
         Public Overrides Sub LayoutFinalCircuit(ByVal circuit As CircuitOM, ByVal _circuit_index As UInteger, Optional ByVal _handle_adjustment As Boolean = True)
 
             If CompactedMode Then
@@ -367,39 +310,6 @@ Namespace Layouts
 
         End Sub
 
-        Public Overrides Sub LayoutFinalCircuitFromExtensionBoard(ByVal circuit As CircuitOM, ByVal index As UInteger, ByVal _extension_board As LayoutOM, ByVal _extension_index As UInteger, Optional ByVal _handle_adjustment As Boolean = True)
-
-            If Me._acting_extension Then
-                Me.Update()
-                Dim _g = DirectCast(Me._effective_group(), ExtendableOM)
-                If _g IsNot Nothing Then
-                    ' The circuit index and the originating extension board pass up unchanged.
-                    ' Only the extension index is replaced by this board's position in its group,
-                    ' so a chain of extensions forwards to the first board that lays out itself.
-                    _g.LayoutFinalCircuitFromExtensionBoard(circuit, index, _extension_board, DirectCast(_g, GroupOM)._index_of_incl(Me), _handle_adjustment)
-                End If
-            Else
-                MyBase.LayoutFinalCircuitFromExtensionBoard(circuit, index, _extension_board, _extension_index, _handle_adjustment)
-            End If
-
-        End Sub
-
-        Public Overrides Sub LayoutDistributionCircuitFromExtensionBoard(ByVal circuit As CircuitOM, ByVal index As UInteger, ByVal _extension_board As LayoutOM, ByVal _extension_index As UInteger)
-
-            If Me._acting_extension Then
-                Dim _g = DirectCast(Me._effective_group(), ExtendableOM)
-                Me.Internal._replace_extensions()
-                Me.Update()
-                If _g IsNot Nothing Then
-                    ' As above, only the extension index changes on the way up.
-                    _g.LayoutDistributionCircuitFromExtensionBoard(circuit, index, _extension_board, DirectCast(_g, GroupOM)._index_of_incl(Me))
-                End If
-            Else
-                MyBase.LayoutDistributionCircuitFromExtensionBoard(circuit, index, _extension_board, _extension_index)
-            End If
-
-        End Sub
-
         ''' <summary>
         ''' In extension mode this board does no layout of its own and asks its group to do it.
         ''' </summary>
@@ -424,13 +334,6 @@ Namespace Layouts
         End Sub
 
         ''' <summary>
-        ''' Lets overrides reach the base request and bypass the routing to the group.
-        ''' </summary>
-        Protected Overridable Sub _RaiseNeedLayoutInternal()
-            MyBase.RaiseNeedLayout()
-        End Sub
-
-        ''' <summary>
         ''' Extensions are replaced and the board updated even when _no_need_layout suppresses
         ''' sending it to the group.
         ''' </summary>
@@ -449,13 +352,6 @@ Namespace Layouts
             End If
         End Sub
 
-
-        Public Overrides Sub _RaiseDrawConductor()
-
-            MyBase._RaiseDrawConductor()
-
-        End Sub
-
         Protected Overrides Function _condition_to_raise_draw_conductor() As Boolean
             ' And evaluates both operands, so the base condition is always called.
             Return MyBase._condition_to_raise_draw_conductor() And (Not Me._acting_extension)
@@ -467,46 +363,6 @@ Namespace Layouts
             MyBase.DrawConductor(who)
 
         End Sub
-
-        ''' <summary>
-        ''' Walks up from this board while the current layout acts as an extension, then returns the
-        ''' first layout that lays out on its own through _supply. A board inside a switchboard is
-        ''' reached through its LayoutManager; any other board goes through its Group; when that is
-        ''' Nothing, this board's tree parent tag is used. _index and _eside describe the last hop.
-        ''' If this board is not acting as an extension, _supply is Me and _index and _eside keep
-        ''' their incoming values.
-        ''' </summary>
-        Protected Function _upstream_index(ByRef _supply As LayoutOM, ByRef _index As UInteger, ByRef _eside As FeederSide) As UInteger
-
-            Dim _layout As LayoutOM = Me,
-                _circuit As CircuitOM,
-                _board As SwitchBoardOM
-
-            Do While _layout._acting_extension
-                _circuit = _layout
-                _board = TryCast(_layout, SwitchBoardOM)
-                If _board Is Nothing Then
-                    _layout = _circuit.Group
-                    _index = _layout._index_of_incl(_circuit)
-                Else
-                    _layout = _board.LayoutManager
-                    _index = _board.LayoutManagerFromIndex
-                End If
-                If _layout Is Nothing Then
-                    _layout = Me.TreeNode.Parent.Tag
-                    _index = _layout._index_of_incl(_circuit)
-                End If
-                _eside = _layout._side(_index)
-
-            Loop
-
-            _supply = _layout
-
-        End Function
-
-        Private Function _upstream_index1(ByRef _supply As LayoutOM, ByRef _index As UInteger, ByRef _eside As FeederSide) As UInteger Implements ExtensionBoardOM._upstream_index
-            Return _upstream_index(_supply, _index, _eside)
-        End Function
 
         Public Overrides Sub DrawConductorGroups(ByVal who As CircuitOM)
             ' On success, the upstream layout draws the shared conductor groups first and then
@@ -588,18 +444,6 @@ Namespace Layouts
             End If
 
         End Sub
-
-        Public Overrides Function clone() As ExposedOM
-
-            Return New BaseExtensionBoard(Of SourceType, ContainerType)(Me)
-
-        End Function
-
-        Public Overrides Function clone_no_children() As ExposedLayoutOM
-
-            Return New BaseExtensionBoard(Of SourceType, ContainerType)(Me, InitializationMethod.Normal)
-
-        End Function
 
         ''' <summary>
         ''' In extension mode _do_clean_up is not used.
@@ -729,7 +573,7 @@ Namespace Layouts
         ''' Extension boards nested on side One add their circuits first, then this board's own.
         ''' Only atoms that are not groups go into _final_circuits.
         ''' </summary>
-        Public Sub _layout_final_circuits(ByVal _source_box As Box, ByVal _final_circuits As List(Of CircuitOM)) Implements LayoutOM._layout_final_circuits
+        Public Sub _layout_final_circuits(ByVal _source_box As Box, ByVal _final_circuits As List(Of CircuitOM)) Implements LayoutOM._layout_final_circuits, Primitives.ExtensionBoardOM._layout_final_circuits
 
             Dim _layout As ExtensionBoardOM
 
@@ -745,7 +589,7 @@ Namespace Layouts
         ''' <summary>
         ''' Recurses into nested extension boards. Empty slots and groups get no conductor.
         ''' </summary>
-        Public Sub _draw_conductors_extension_board() Implements LayoutOM._draw_conductors_extension_board
+        Public Sub _draw_conductors_extension_board() Implements LayoutOM._draw_conductors_extension_board, Primitives.ExtensionBoardOM._draw_conductors_extension_board
 
             Dim _circuit As CircuitOM
 
@@ -769,37 +613,6 @@ Namespace Layouts
         End Sub
 
         ''' <summary>
-        ''' Recurses up the chain of extensions the same way. The all-dbs lookup runs on the first
-        ''' non-extension group, for the side this board occupies in it.
-        ''' </summary>
-        Public Overridable Function _retrieve_all_dbs() As Object Implements LayoutOM._retrieve_all_dbs
-
-            Dim _supply_layout = Me._effective_group
-            If _supply_layout._acting_extension Then
-                Return DirectCast(_supply_layout, ExtensionBoardOM)._retrieve_all_dbs
-            Else
-                Return _supply_layout._obtain_all_dbs(_supply_layout._side(_supply_layout._index_of_incl(Me)))
-            End If
-
-        End Function
-
-        ''' <summary>
-        ''' Returns the first ancestor group that is not acting as an extension, or Nothing when
-        ''' this board has no group.
-        ''' </summary>
-        Public Overridable Function _obtain_upstream_db() As Object Implements LayoutOM._obtain_upstream_db
-
-            Dim _supply_layout = Me._effective_group
-            If _supply_layout Is Nothing Then Return Nothing
-            If _supply_layout._acting_extension Then
-                Return DirectCast(_supply_layout, ExtensionBoardOM)._obtain_upstream_db
-            Else
-                Return _supply_layout
-            End If
-
-        End Function
-
-        ''' <summary>
         ''' An undo step is recorded only when the value changes, before it is stored.
         ''' </summary>
         Public Overrides Property _acting_extension() As Boolean Implements ExtensionBoardOM._acting_extension
@@ -819,7 +632,7 @@ Namespace Layouts
         ''' Shadows the base member, so access through a base-typed reference does not reach this
         ''' field.
         ''' </summary>
-        Public Shadows Property _formerly_acting_extension() As Boolean
+        Public Shadows Property _formerly_acting_extension() As Boolean Implements ExtensionBoardOM._formerly_acting_extension
             Get
                 Return Me.__formerly_acting_extension
             End Get

@@ -8,7 +8,7 @@ Imports PelmeRa.VDFTypes
 Imports MiviTro.Geometry
 
 Namespace Layouts
-    <Serializable()>
+    
     Partial Public MustInherit Class BasicLayout(Of SourceType As {FeederOM, Class, New})
         Inherits BasicGroup(Of SourceType)
         Implements LayoutOM
@@ -414,51 +414,6 @@ Namespace Layouts
             ' idx indexes TreeNode.Nodes, so an out-of-range value throws.
             Dim node = DirectCast(TreeNode.Nodes(idx).ExtendedTag, CircuitOM)
             If Not node Is Nothing Then Remove(node, True, True)
-        End Sub
-
-        ''' <summary>
-        ''' Single phases shrink the container by one slot and anything else by three. For example,
-        ''' length 12 becomes 11 or 9.
-        ''' </summary>
-        Protected Sub _resize_by_phase(container As BasicContainer(Of CircuitOM), phase As Phase)
-            If phase = Phase.PHASE_1 OrElse phase = Phase.PHASE_2 OrElse phase = Phase.PHASE_3 Then
-                container._resize(container.Length - 1)
-            Else
-                container._resize(container.Length - 3)
-            End If
-        End Sub
-
-        Public Sub _shift_down_by_phase(array As System.Array, index As UInt32, phase As Phase)
-            If phase = Phase.PHASE_1 OrElse phase = Phase.PHASE_2 OrElse phase = Phase.PHASE_3 Then
-                Arrays._shift_array_down(array, array.Length, index)
-            Else
-                Arrays._shift_ways_down(array, array.Length, index)
-            End If
-        End Sub
-
-        Protected Sub _shift_up_by_phase(array As System.Array, index As UInt32, phase As Phase)
-            If phase = Phase.PHASE_1 OrElse phase = Phase.PHASE_2 OrElse phase = Phase.PHASE_3 Then
-                ' The index is passed as the length, so only the part before it is shifted.
-                Arrays._shift_array_down(array, index, Nothing)
-            Else
-                Arrays._shift_ways_down(array, index, Nothing)
-            End If
-        End Sub
-
-        Public Event RelayoutEventBefore(ly As LayoutOM) Implements LayoutOM.RelayoutEventBefore
-        Public Event RelayoutEventAfter(ly As LayoutOM) Implements LayoutOM.RelayoutEventAfter
-
-        ''' <summary>
-        ''' Add conductors below for the circuits. Conductors also exist in by-passed circuits
-        ''' </summary>
-        ''' <param name="_box"></param>
-        Public Overridable Sub _add_conductors_below_internal(_box As Box)
-            ' Empty entries in ConductorArray are skipped.
-            For Each itm As Object In Me.ConductorArray
-                If Not itm Is Nothing Then
-                    Algo._add_conductor_internal(itm, _box)
-                End If
-            Next
         End Sub
     End Class
 End Namespace

@@ -4,7 +4,7 @@ Imports MiviTro.Geometry
 Imports System.Runtime.InteropServices
 Imports PelmeRa.Groups
 Imports PelmeRa.Elements
-Imports Algo
+Imports PelmeRa.Layouts.Algo
 Imports System.Collections.Generic
 Imports PelmeRa.VDFTypes
 Imports Wintellect.PowerCollections
@@ -12,70 +12,19 @@ Imports Wintellect.PowerCollections
 
 Namespace Layouts
 
-    <Serializable()>
+    
     Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, New})
         Inherits BasicGroup(Of SourceType)
         Implements LayoutOM, System.Runtime.Serialization.ISerializable
 
 #Region "some accesors for this classes and subclasses"
 
-        Public Property _disableDisplacmentForReconnectinOrphan As Boolean
-
-        Public ReadOnly Property LowerModulespX As Double
-            Get
-                Return lowerModules_pX
-            End Get
-        End Property
-
-        Public ReadOnly Property LowerModulespY As Double
-            Get
-                Return lowerModules_pY
-            End Get
-        End Property
-
-        Public Property LastLayoutPadding As Double
-            Get
-                Return _last_layout_padding
-            End Get
-            Set(ByVal value As Double)
-                ' Undo is recorded only on a real change, so setting an equal value adds no undo
-                ' entry.
-                If value <> _last_layout_padding Then
-                    _check_undo()
-                    _last_layout_padding = value
-                End If
-            End Set
-        End Property
-
-        Public Property CompactedMode As Boolean
-            Get
-                Return _compacted_mode
-            End Get
-            Set(ByVal value As Boolean)
-                If value <> _compacted_mode Then
-                    _check_undo()
-                    _compacted_mode = value
-                End If
-            End Set
-        End Property
-
-        Public Property ForceHideWays As Boolean
-            Get
-                Return _force_hide_ways
-            End Get
-            Set(ByVal value As Boolean)
-                If value <> _force_hide_ways Then
-                    _check_undo()
-                    _force_hide_ways = value
-                End If
-            End Set
-        End Property
 
         ''' <summary>
         ''' This property should prevent duplication of code when dealing with the final circuits hidden in normal mode.
         ''' </summary>
         ''' <returns>True provided there is at least one final circuit hidden in normal mode</returns>
-        Public Function _has_hidden_final_circuit() As Boolean
+        Public Function _has_hidden_final_circuit() As Boolean Implements LayoutOM._has_hidden_final_circuit
             Dim l As List(Of PositionInformation) = Me._position_information
             For Each pi As PositionInformation In l
                 ' Groups are skipped, so only final circuits count. A circuit forced into display
@@ -94,7 +43,7 @@ Namespace Layouts
         ''' This property should prevent duplication of code when dealing with the final circuits shown in normal mode.
         ''' </summary>
         ''' <returns>True provided there is at least one final circuit shown in normal mode</returns>
-        Public Function _has_shown_final_circuit() As Boolean
+        Public Function _has_shown_final_circuit() As Boolean Implements LayoutOM._has_shown_final_circuit
             Dim l As List(Of PositionInformation) = Me._position_information
             For Each pi As PositionInformation In l
                 If Not pi._circuit Is Nothing AndAlso Not TypeOf pi._circuit Is GroupOM Then
@@ -106,10 +55,6 @@ Namespace Layouts
             Return False
         End Function
 
-        Public Function _acceptable_number_of_levels(ByVal _number_of_levels As UInt32) As Boolean
-            Return Helper._acceptable_number_of_levels_internal(Atoms.Length, _number_of_levels, Me._number)
-        End Function
-
 #End Region
 
 #Region "tether and untether"
@@ -119,7 +64,7 @@ Namespace Layouts
         ''' (Like the catch in switchboards). It will effectively tether
         ''' the normal distribution circuits that should be otherwise untethered.
         ''' </summary>
-        Protected Overridable Sub _tether_distribution_circuits() Implements LayoutOM._tether_distribution_circuits
+        Protected Overridable Sub _tether_distribution_circuits() Implements LayoutOM._tether_distribution_circuits, Primitives.LayoutOM._tether_distribution_circuits
             ' This guard stops re-entry while nested layouts and switchboards call back into
             ' tethering.
             If Not _tethering_distribution_circuits Then
@@ -175,7 +120,7 @@ Namespace Layouts
         ''' In the current set up, it is just basically a converse transformation relatively to the previous one.
         ''' Also the switchboards will override this method with something more interesting.
         ''' </summary>
-        Protected Overridable Sub _untether_distribution_circuits(Optional ByVal _do_post_untether_op As Boolean = True) Implements LayoutOM._untether_distribution_circuits
+        Protected Overridable Sub _untether_distribution_circuits(Optional ByVal _do_post_untether_op As Boolean = True) Implements LayoutOM._untether_distribution_circuits, Primitives.LayoutOM._untether_distribution_circuits
             ' This guard stops re-entry during nested untethering.
             If Not _untethering_distribution_circuits Then
                 _untethering_distribution_circuits = True
@@ -263,23 +208,9 @@ Namespace Layouts
 
 #End Region
 
-        Public Overridable Function _condition_for_clear_way(ByVal _kc As CircuitOM) As Boolean Implements LayoutOM._condition_for_clear_way
-            ' Only final circuits are cleared when not shown in the current mode. A group never
-            ' has its way cleared. An empty slot is cleared only in compacted mode.
-            If Not _kc Is Nothing AndAlso Not TypeOf _kc Is GroupOM AndAlso Functions._way_not_shown(_kc, CompactedMode) Then Return True
-            If _kc Is Nothing And _compacted_mode Then Return True
-            Return False
-        End Function
 
 #Region "_way_visibility_handler"
 
-        Public Overridable Sub _way_visibility_handler() Implements LayoutOM._way_visibility_handler
-            ' In presentation mode, visibility is driven by the alternate clear and restore
-            ' methods, so nothing happens here and no undo is recorded.
-            If _presentation_mode Then Exit Sub
-            Me._check_undo()
-            Me._ways_visibility_from_container(List, ListSwitchboards, ListAllSwitchboards)
-        End Sub
 
 
         Protected Function _determine_if_reversed() As Boolean Implements LayoutOM._determine_if_reversed
@@ -298,7 +229,7 @@ Namespace Layouts
 
 #Region "_incomer_devices_post_op"
 
-        Public Overridable Sub _incomer_devices_post_op()
+        Public Overridable Sub _incomer_devices_post_op() Implements LayoutOM._incomer_devices_post_op
             Me.Update()
             Dim _group As LayoutOM = Me._effective_group
             ' A single-source group always gets a full layout. Otherwise, manual mode only redraws
@@ -317,12 +248,6 @@ Namespace Layouts
 #End Region
 
 #Region "_allow_change_to_way"
-        ''' <summary>
-        ''' This one is meant to be relevant only in the context of element swap.
-        ''' </summary>
-        Public Overridable Function _allow_change_to_way(ByVal _element As element) As Boolean
-            Return True
-        End Function
 
 #End Region
 
@@ -330,18 +255,13 @@ Namespace Layouts
         ''' This one sets the final circuit standard breadth.
         ''' </summary>
         Protected _final_circuit_standard_breadth As Double
-        Public ReadOnly Property FinalCircuitStandardBreadth As Double
-            Get
-                Return _final_circuit_standard_breadth
-            End Get
-        End Property
 
 #Region "_make_no_downstream_db_manual_mode"
         ''' <summary>
         ''' This method comes in handy in cases where the manual mode is checked on / off for an underlying switchboard
         ''' fed by this distribution circuit.
         ''' </summary>
-        Public Overridable Sub _make_no_downstream_db_manual_mode(Optional ByVal _side As FeederSide = FeederSide.One)
+        Public Overridable Sub _make_no_downstream_db_manual_mode(Optional ByVal _side As FeederSide = FeederSide.One) Implements LayoutOM._make_no_downstream_db_manual_mode
             Dim _triplets As List(Of Triplet) = Nothing
             ' The triplets output is not used, and every managed downstream board gets the same
             ' flag.
@@ -354,13 +274,6 @@ Namespace Layouts
 
 #Region "_make_downstream_db_manual_mode"
 
-        Public Overridable Sub _make_downstream_db_manual_mode(Optional ByVal _side As FeederSide = FeederSide.One)
-            Dim _triplets As List(Of Triplet) = Nothing
-            Dim l As List(Of CircuitOM) = Me._obtain_managed_dbs(_triplets, _side, True)
-            For Each db As CircuitOM In l
-                db.IsManualMode = True
-            Next
-        End Sub
 
 
 #End Region
@@ -399,24 +312,11 @@ Namespace Layouts
             _recreate_conductor_padding()
         End Sub
 
-        Protected Sub _replace_all_conductor_paddings(ByVal _new_circuit As CircuitOM)
-            _check_undo()
-            For _index As Integer = 0 To Me.Atoms.Length - 1
-                ' For each atom whose extended circuit is a layout, the offsets keyed by this
-                ' layout move to _new_circuit with their indices unchanged.
-                Dim gp As CircuitOM = Me._circuit_extended(_index)
-                Dim lb As LayoutOM = TryCast(gp, LayoutOM)
-                If Not lb Is Nothing Then
-                    lb._replace_conductor_padding(Me, _new_circuit, -1, -1)
-                End If
-            Next
-        End Sub
-
 #End Region
 
 #Region "_remove_conductor_padding"
 
-        Public Sub _remove_conductor_padding(ByVal _circuit As CircuitOM, ByVal _from_index As UInt32)
+        Public Sub _remove_conductor_padding(ByVal _circuit As CircuitOM, ByVal _from_index As UInt32) Implements LayoutOM._remove_conductor_padding
             ' Same order as the setter: the old offset is recorded before the key is removed.
             Me._check_undo_conductor_padding(_circuit, _from_index)
             Me._conductor_padding.Remove(Me._retrieve_key(_circuit, _from_index))
@@ -444,15 +344,6 @@ Namespace Layouts
             Me._conductor_padding = _switchboard._copy_conductor_padding_dictionary()
         End Sub
 
-        Protected Overrides Sub _mirror_db(ByVal _switchboard As LayoutOM)
-            ' The base mirror runs first, then undo is taken, and only then are the offsets and
-            ' spacings copied.
-            MyBase._mirror_db(_switchboard)
-            Me._check_undo()
-            Me._mirror_conductor_padding(_switchboard)
-            Me._mirror_padding(_switchboard)
-        End Sub
-
 #End Region
 
 #Region "_store_conductor padding"
@@ -468,7 +359,7 @@ Namespace Layouts
 
 #Region "_remove_conductor_paddings"
 
-        Public Sub _remove_conductor_paddings(ByVal _supply As CircuitOM)
+        Public Sub _remove_conductor_paddings(ByVal _supply As CircuitOM) Implements Primitives.LayoutOM._remove_conductor_paddings
             ' The keys are copied first so that entries are not removed while the live key
             ' collection is being enumerated.
             Dim _keys As PaddingKey() = Me._conductor_padding.Keys.ToArray
@@ -500,7 +391,7 @@ Namespace Layouts
             Return _retrieve_key(Me.Group, Me.Group._index_of(Me))
         End Function
 
-        Default Public Property ConductorPadding(ByVal _supply As CircuitOM, ByVal _index As UInt32) As gPoint
+        Default Public Property ConductorPadding(ByVal _supply As CircuitOM, ByVal _index As UInt32) As gPoint Implements LayoutOM.ConductorPadding
             Get
                 Dim l As PaddingKey = Me._retrieve_key(_supply, _index)
                 If Me._conductor_padding.ContainsKey(l) Then
@@ -526,7 +417,7 @@ Namespace Layouts
             Me.AfterModification()
         End Sub
 
-        Public Overrides Function Terminal(Optional ByVal _source As LayoutOM = Nothing, Optional ByRef index As UInt32 = CType(Nothing, UInt32)) As gPoint
+        Public Overrides Function Terminal(Optional ByVal _source As LayoutOM = Nothing, Optional ByRef index As UInt32 = CType(Nothing, UInt32)) As gPoint Implements LayoutOM.Terminal
             Dim _g As gPoint = MyBase.Terminal(_source, index)
             ' This runs AfterModification as a side effect of computing the terminal.
             Me.AfterModification()
@@ -535,28 +426,6 @@ Namespace Layouts
 
 #Region "DisableLayoutHandlerAfter - EnableLayoutHandlerAfter"
 
-        ''' <summary>
-        ''' Only the first caller gets the token that is stored in the lock. A call made while the
-        ''' lock is held leaves it as it is, so the flag clears only when that first token is passed
-        ''' back to EnableLayoutHandlerAfter.
-        ''' </summary>
-        Public Function DisableLayoutHandlerAfter() As Guid
-            If _lock_layout_handler_after Is Nothing Then
-                Dim g As Guid = Guid.NewGuid
-                _lock_layout_handler_after = g
-                _no_layout_handler_after = True
-                Return g
-            End If
-        End Function
-
-        Public Sub EnableLayoutHandlerAfter(ByVal _guid As Guid)
-            ' The stored token is a boxed Guid, so Equals compares values, not references. Any
-            ' other Guid leaves the handler disabled.
-            If Not _lock_layout_handler_after Is Nothing AndAlso _lock_layout_handler_after.Equals(_guid) Then
-                _lock_layout_handler_after = Nothing
-                _no_layout_handler_after = False
-            End If
-        End Sub
 
 #End Region
 
@@ -565,7 +434,7 @@ Namespace Layouts
         ''' <summary>
         ''' Undo is checked before the lock changes, and the same single-token rule applies.
         ''' </summary>
-        Public Function DisableCircuitAddRemoveHandler() As Guid
+        Public Function DisableCircuitAddRemoveHandler() As Guid Implements Primitives.LayoutOM.DisableCircuitAddRemoveHandler
             Me._check_undo()
             If _disable_add_remove_lock Is Nothing Then
                 _disable_circuit_add_remove_handler = True
@@ -574,7 +443,7 @@ Namespace Layouts
             End If
         End Function
 
-        Public Sub EnableCircuitAddRemoveHandler(ByVal _guid As Guid)
+        Public Sub EnableCircuitAddRemoveHandler(ByVal _guid As Guid) Implements Primitives.LayoutOM.EnableCircuitAddRemoveHandler
             Me._check_undo()
             If _disable_add_remove_lock Is Nothing Then Exit Sub
             If _guid.Equals(_disable_add_remove_lock) Then
@@ -587,70 +456,15 @@ Namespace Layouts
 
 #Region "DisableLayout-EnableLayout"
 
-        ''' <summary>
-        ''' Same single-token rule as DisableLayoutHandlerAfter. Only the caller holding the stored
-        ''' Guid can turn layout back on.
-        ''' </summary>
-        Public Function DisableLayout() As Guid
-            If _lock_no_layout Is Nothing Then
-                Dim g As Guid = Guid.NewGuid
-                _lock_no_layout = g
-                _no_layout = True
-                Return g
-            End If
-        End Function
-
-        Public Sub EnableLayout(ByVal _guid As Guid)
-            If Not _lock_no_layout Is Nothing AndAlso _lock_no_layout.Equals(_guid) Then
-                _lock_no_layout = Nothing
-                _no_layout = False
-            End If
-        End Sub
 
 #End Region
 
 #Region "DisableRegrow-EnableRegrow"
 
-        Public Function DisableRegrow() As Guid
-            If _lock_no_regrow Is Nothing Then
-                Dim g As Guid = Guid.NewGuid
-                _lock_no_regrow = g
-                _no_regrow = True
-                Return g
-            End If
-        End Function
-
-        Public Sub EnableRegrow(ByVal _guid As Guid)
-            If Not _lock_no_regrow Is Nothing AndAlso _lock_no_regrow.Equals(_guid) Then
-                _lock_no_regrow = Nothing
-                _no_regrow = False
-            End If
-        End Sub
 
 #End Region
 
 #Region "DisableRestore - EnableRestore"
-        Public ReadOnly Property NoRestore As Boolean
-            Get
-                Return _no_restore
-            End Get
-        End Property
-
-        Public Function DisableRestore() As Guid
-            If _lock_no_restore Is Nothing Then
-                Dim g As Guid = Guid.NewGuid
-                _lock_no_restore = g
-                _no_restore = True
-                Return g
-            End If
-        End Function
-
-        Public Sub EnableRestore(ByVal _guid As Guid)
-            If Not _lock_no_restore Is Nothing AndAlso _lock_no_restore.Equals(_guid) Then
-                _lock_no_restore = Nothing
-                _no_restore = False
-            End If
-        End Sub
 
 #End Region
 

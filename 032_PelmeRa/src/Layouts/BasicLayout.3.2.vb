@@ -1,6 +1,6 @@
 Imports ElectricalCommon
 
-Imports Algorithm
+Imports PelmeRa.Layouts.Algo
 
 
 Imports ElectricalOMCommon
@@ -23,8 +23,8 @@ Imports MiviTro.Generics
 
 Namespace Layouts
 
-    <Serializable()>
-    Public MustInherit Class BasicLayout(Of SourceType As {New, Class, FeederOM})
+    
+    Partial Public MustInherit Class BasicLayout(Of SourceType As {New, Class, FeederOM})
 
         Inherits BasicGroup(Of SourceType)
 
@@ -32,7 +32,7 @@ Namespace Layouts
 
 #Region "OM Implementation"
 
-        Public Overridable Sub _clear_empty_modules()
+        Public Overridable Sub _clear_empty_modules() Implements LayoutOM._clear_empty_modules
 
             Dim db As CircuitOM
 
@@ -269,29 +269,6 @@ Namespace Layouts
 
         End Function
 
-        Public Property _bypass_repositioning As Boolean
-
-        Protected Function _condition_for_regrow_if_undergoing_section_pasting(_root_container As RootContainer)
-
-            ' During a section paste this layout regrows unless NoRegrow is set, whatever the
-            ' other conditions.
-            Return _root_container._performing_extension_action AndAlso Not Me.NoRegrow
-
-        End Function
-
-        Protected Function _regrow_ok(ByRef _db As db, _root_container As RootContainer) As Boolean
-
-            _db = TryCast(Me.TreeNode, db)
-
-            ' And binds tighter than Or here, so this reads: pasting condition Or (not floating
-            ' And (regrow not blocked on this layout or its db, Or compacted with empty ways
-            ' visible) And source not part of a layout And not deserializing). Or and And do not
-            ' short-circuit, so Me.Source is read on every call and _db is set even when the
-            ' result is False.
-            Return Me._condition_for_regrow_if_undergoing_section_pasting(_root_container) Or Not Me.Floating And (Not Me.NoRegrow And Not (_db IsNot Nothing AndAlso _db.NoRegrow) Or Me.CompactedMode AndAlso Me._has_empty_ways_visible()) And Not Me.Source._part_of_layout And Not RootContainer._deserializing
-
-        End Function
-
         Protected Function _fix_for_old_projects() As Boolean
 
             Me._bypass_repositioning = True
@@ -443,55 +420,7 @@ Namespace Layouts
             End Set
         End Property
 
-        ''' <summary>
-        ''' The counters are ByRef and only incremented, so the caller must initialise them.
-        ''' _display_length counts every non-null supply that is not a SingleSourceOM, across all
-        ''' switchboard circuits. _display_index is the 1-based position of _switchboard, and the
-        ''' last match wins. If _switchboard is never found, _display_index is left unchanged.
-        ''' Example: supplies [layout, Nothing, single-source, layout] with _switchboard at the
-        ''' fourth gives length 2, index 2.
-        ''' </summary>
-        Protected Sub _switchboards_padding_information_internal(_dbs As IEnumerable(Of CircuitOM), _source As LayoutOM, _switchboard As SwitchBoardOM, ByRef _display_index As UInteger, _
-                                                                 ByRef _display_length As UInteger, _side As FeederSide)
-
-            Dim _switchboard_, _s1 As SwitchBoardOM
-
-            For Each _db In _dbs
-
-                _switchboard_ = TryCast(_db, SwitchBoardOM)
-
-                If Not _switchboard_ Is Nothing Then
-
-                    With _switchboard_.Supplies
-
-                        For i As Integer = 0 To .Length - 1
-
-                            Dim _l As LayoutOM = .Item(i)
-
-                            If Not _l Is Nothing AndAlso TryCast(_l, SingleSourceOM) Is Nothing Then
-
-                                _display_length += 1
-
-                                If _switchboard_.Switchboards.Item(i) Is _switchboard Then
-
-                                    _display_index = _display_length
-
-                                End If
-
-                            End If
-
-                        Next
-
-                    End With
-
-
-                End If
-
-            Next
-
-        End Sub
-
-        Public Overridable Sub _switchboards_padding_information(_source As LayoutOM, _switchboard As SwitchBoardOM, ByRef _display_index As UInteger, ByRef _display_length As UInteger, Optional _side As FeederSide = FeederSide.One)
+        Public Overridable Sub _switchboards_padding_information(_source As LayoutOM, _switchboard As SwitchBoardOM, ByRef _display_index As UInteger, ByRef _display_length As UInteger, Optional _side As FeederSide = FeederSide.One) Implements LayoutOM._switchboards_padding_information
 
             Dim _dbs As List(Of Algo.Triplet)
 
@@ -553,87 +482,7 @@ Namespace Layouts
             End If
         End Sub
 
-        ''' <summary>
-        ''' PB phases take 1 module, M phases 2, and P3 3. Any other phase returns Nothing.
-        ''' </summary>
-        Shared Function _number_of_modules(kc As CircuitOM)
-
-            Dim modules As Object
-
-            Select Case kc.Phase
-
-                Case ElectricalOMCommon.Elements.Phase.PB1
-
-                    modules = 1
-
-                Case ElectricalOMCommon.Elements.Phase.PB2
-
-                    modules = 1
-
-                Case ElectricalOMCommon.Elements.Phase.PB3
-
-                    modules = 1
-
-                Case ElectricalOMCommon.Elements.Phase.M1
-
-                    modules = 2
-
-                Case ElectricalOMCommon.Elements.Phase.M2
-
-                    modules = 2
-
-                Case ElectricalOMCommon.Elements.Phase.M3
-
-                    modules = 2
-
-                Case ElectricalOMCommon.Elements.Phase.P3
-
-                    modules = 3
-
-
-            End Select
-
-            Return modules
-
-        End Function
-
-        ''' <summary>
-        ''' Keys and points are cloned so the copy shares no gPoint with this layout. Nothing values
-        ''' stay Nothing.
-        ''' </summary>
-        Overridable Function _copy_conductor_padding_dictionary() As Wintellect.PowerCollections.DictionaryImplementation(Of PaddingKey, gPoint)
-
-            Dim _padding_dictionary As New Wintellect.PowerCollections.DictionaryImplementation(Of PaddingKey, gPoint)
-
-            Dim _pad As gPoint
-
-            Dim _key As PaddingKey
-
-            Dim _cpad As PaddingKey
-
-            For Each _item In Me._conductor_padding
-
-                _pad = _item.Value
-
-                _cpad = _item.Key._clone()
-
-                If Not _pad Is Nothing Then
-
-                    _padding_dictionary(_cpad) = _pad.Clone
-
-                Else
-
-                    _padding_dictionary(_cpad) = Nothing
-
-                End If
-
-            Next
-
-            Return _padding_dictionary
-
-        End Function
-
-        Overridable Function _copy_conductor_padding_restricted() As gPoint
+        Overridable Function _copy_conductor_padding_restricted() As gPoint Implements Primitives.LayoutOM._copy_conductor_padding_restricted
 
             Dim _padding As gPoint
 
@@ -689,47 +538,7 @@ Namespace Layouts
 
         End Sub
 
-        ''' <summary>
-        ''' Keeps the largest absolute component and points it along the parent orientation: Left
-        ''' +x, Right -x, Top -y, Bottom +y. Example: (3, -5) under Top gives (0, -5); under Left it
-        ''' gives (5, 0). Orientation types are matched exactly, and any other type returns Nothing.
-        ''' </summary>
-        Protected Overridable Function _corrected_conductor_padding_orientations(_new_padding As gPoint, _parent_orientation As Relative) As gPoint
-
-            With _parent_orientation
-
-                Dim _d As Double = Math.Max(Math.Abs(_new_padding.x), Math.Abs(_new_padding.y))
-
-                Dim _XX As gPoint
-
-                Select Case .GetType
-
-                    Case GetType(Algo.Left)
-
-                        _XX = New gPoint(_d, 0, 0)
-
-                    Case GetType(Algo.Right)
-
-                        _XX = New gPoint(-_d, 0, 0)
-
-                    Case GetType(Algo.Top)
-
-                        _XX = New gPoint(0, -_d, 0)
-
-                    Case GetType(Algo.Bottom)
-
-                        _XX = New gPoint(0, _d, 0)
-
-
-                End Select
-
-                Return _XX
-
-            End With
-
-        End Function
-
-        Overridable Sub _reset_conductor_padding()
+        Overridable Sub _reset_conductor_padding() Implements Primitives.LayoutOM._reset_conductor_padding
 
             If Not Me.Group Is Nothing Then
 
@@ -757,79 +566,7 @@ Namespace Layouts
 
         End Sub
 
-        Overridable Sub _reset_conductor_padding_with_reorientation_internal(_supply As LayoutOM, _index As UInteger)
-
-            If Not _supply Is Nothing Then
-
-                Dim _key As PaddingKey = _retrieve_key(_supply, _index)
-
-                If Not _key Is Nothing Then
-
-                    Me._check_undo()
-
-                    Dim _t As Relative = _supply(_supply._side(_index))
-
-                    Dim _p As gPoint = Me._corrected_conductor_padding_orientations(New gPoint(Me._conductor_padding(_key)), _t)
-
-                    ' The stored gPoint is changed in place, so every holder of that instance sees
-                    ' the new values.
-                    With Me._conductor_padding(_key)
-
-                        .x = _p.x
-
-                        .y = _p.y
-
-                    End With
-
-                End If
-
-            End If
-
-        End Sub
-
-        Overridable Sub _reset_conductor_padding_with_reorientation_alt()
-
-            Dim _key As PaddingKey = Me._retrieve_key_from_parent()
-
-            If Not _key Is Nothing Then
-
-                Me._check_undo()
-
-                Dim _p1 As LayoutOM = _key._supply
-
-                Dim _i As UInteger = _key._index
-
-                Dim _t As Relative = _p1(_p1._side(_i))
-
-                Dim _pd As gPoint
-
-                ' A missing key ends the call, and a Nothing padding stays Nothing. Undo has
-                ' already been recorded either way.
-                If Me._conductor_padding.ContainsKey(_key) Then
-
-                    _pd = Me._conductor_padding(_key)
-
-                    If Not _pd Is Nothing Then
-
-                        Dim _p As gPoint = Me._corrected_conductor_padding_orientations(New gPoint(_pd), _t)
-
-                        _pd.x = _p.x
-
-                        _pd.y = _p.y
-
-                    End If
-
-                Else
-
-                    Return
-
-                End If
-
-            End If
-
-        End Sub
-
-        Overridable Sub _reset_conductor_padding_with_reorientation()
+        Overridable Sub _reset_conductor_padding_with_reorientation() Implements Primitives.LayoutOM._reset_conductor_padding_with_reorientation
 
             Dim _group As LayoutOM = Me.Group
 
@@ -857,179 +594,15 @@ Namespace Layouts
 
         End Sub
 
-        Overridable Sub _copy_from_conductor_paddings_restricted(_circuit As LayoutOM)
-
-            Me._pad_for_copy = _circuit._copy_conductor_padding_restricted()
-
-        End Sub
-
-        Overridable Sub _copy_from_conductor_paddings(_circuit As LayoutOM, _old_ecs As Matrix, _new_ecs As Matrix)
-
-            Me._check_undo()
-
-            Me._conductor_padding = _circuit._copy_conductor_padding_dictionary()
-
-        End Sub
-
 #End Region
 
 #Region "method overrides"
 
 #Region "addup"
 
-        Protected Sub MakeSplitDB()
-
-            Me._check_undo()
-
-            Dim idx = Me._parent.List.IndexOf(Me)
-
-            Dim db As CircuitOM
-
-            Dim _root_container As RootContainer = Me._obtain_root_container()
-
-            Dim _parent As LayoutOM = Me._parent
-
-            ' Restore only applies when the root container tracks this layout. It runs before
-            ' removal so the layout leaves its parent in restored state.
-            If _root_container._contains_key(Me) Then
-
-                _parent.Restore(Me)
-
-            End If
-
-            _parent.Remove(idx, False, False)
-
-            _root_container._remove_group_all(Me)
-
-            ' The bar takes the index this layout vacated, so the board keeps its slot.
-            db = Me._parent.Extend("bar", idx, TreeNode)
-
-            db.TreeNode = TreeNode
-
-            db._conductor_label(CType(Me.TreeNode, ElectricalOMCommon.element).CableLabelForSchematic)
-
-            db._general_label(CType(Me.TreeNode, ElectricalOMCommon.element).getDescriptionForSchematic())
-
-            BasicLayout(Of SourceType).MoveElements(Me, db)
-
-        End Sub
-
-        Protected Sub MakeRegularDB()
-
-            Me._check_undo()
-
-            Dim idx = Me._parent.List.IndexOf(Me)
-
-            Dim _parent = Me._parent
-
-            _parent.Remove(idx, False, False)
-
-            Me._obtain_root_container()._remove_group_all(Me)
-
-            Dim din_rail As CircuitOM
-
-            ' PB1–PB3 boards get the single-phase rail and every other phase the three-phase one.
-            ' This differs from DinRailFromPhase, which tests only for P3.
-            If Me.Phase = ElectricalOMCommon.Elements.Phase.PB1 Or Me.Phase = ElectricalOMCommon.Elements.Phase.PB2 Or Me.Phase = ElectricalOMCommon.Elements.Phase.PB3 Then
-
-                din_rail = New _1PhDinRail("distribution_board_h15_", Algo._bottom)
-
-            Else
-
-                din_rail = New _3PhDinRail("distribution_board_h15_", Algo._bottom)
-
-            End If
-
-            din_rail.Phase = Me.Phase
-
-            din_rail.TreeNode = Me.TreeNode
-
-            ' The tree node points to the new rail before it is inserted into the parent.
-            Me.TreeNode.ExtendedTag = din_rail
-
-            _parent.Add(din_rail, idx)
-
-            din_rail._conductor_label(CType(Me.TreeNode, ElectricalOMCommon.element).CableLabelForSchematic)
-
-            din_rail._general_label(CType(Me.TreeNode, ElectricalOMCommon.element).getDescriptionForSchematic())
-
-            BasicLayout(Of SourceType).MoveElements(Me, din_rail)
-
-        End Sub
 
 #End Region
 
-        Shared Sub MoveElements(from_circuit As LayoutOM, to_circuit As LayoutOM)
-
-            Dim _list As BasicContainer(Of CircuitOM) = from_circuit.List
-
-            ' The target is sized to the source first, so each element can keep its original
-            ' index.
-            to_circuit.Resize(from_circuit.List.Length)
-
-            to_circuit.Internal._copy_devices(from_circuit.Internal)
-
-            Dim db As CircuitOM
-
-            Dim flag, flag1 As Boolean
-
-            ' Device installation is held off for the whole move and released once at the end.
-            Dim uid As Guid = to_circuit.DisableInstallDevices
-
-            For i As Integer = 0 To _list.Length - 1
-
-                db = _list.ActualStore(i)
-
-                If Not db Is Nothing Then
-
-                    flag = _list(i)
-
-                    flag1 = CType(from_circuit, CircuitOM)._obtain_root_container()._contains_key(db)
-
-                    ' Removed from the source before it is added to the target, so a circuit never
-                    ' has two parents.
-                    from_circuit._RemoveNoLayout(db, False)
-
-                    ' Flagged slots are added without layout. The root container's tracking
-                    ' decides between paging and collapsing. Unflagged slots go through the normal
-                    ' Add.
-                    If flag Then
-
-                        If flag1 Then
-
-                            to_circuit._AddNoLayout(db, i)
-
-                            to_circuit.PageInternal(i)
-
-                        Else
-
-                            to_circuit._AddNoLayout(db, i)
-
-                            to_circuit.Collapse(i)
-
-                        End If
-
-                    Else
-
-                        to_circuit.Add(db, i)
-
-                    End If
-
-                End If
-
-            Next
-
-            to_circuit.EnableInstallDevices(uid)
-
-        End Sub
-
-        Public Overridable Sub RemovePlaceHolders()
-
-            ' NoRegrow stays True only if it already was and no placeholder was removed. Removing
-            ' any placeholder allows the next regrow.
-            Me.NoRegrow = Me.NoRegrow And Not Me.Internal._remove_placeholders()
-
-        End Sub
 
         Protected Sub _clean_up()
 
@@ -1038,14 +611,6 @@ Namespace Layouts
             Me.RaiseDrawConductorAbove(False)
 
         End Sub
-
-        Protected Function _condition_for_layout_final_circuit(circuit As CircuitOM) As Boolean
-
-            ' Nothing is laid out in compacted mode. Hidden circuits are laid out only when forced
-            ' into display.
-            Return Not Me.CompactedMode AndAlso (Not circuit._hidden_for_normal_mode OrElse circuit._forced_display)
-
-        End Function
 
         Protected Overridable Sub _f(circuit As CircuitOM)
 

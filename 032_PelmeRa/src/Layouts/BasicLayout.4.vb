@@ -3,27 +3,11 @@ Namespace Layouts
     ''' Serializable base for board layouts. It holds conductor paddings keyed per supply and way,
     ''' and runs the layout and rearrangement passes.
     ''' </summary>
-    <Serializable()>
-    Public MustInherit Class BasicLayout(Of SourceType As {Class, Primitives.FeederOM, New})
+    
+    Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, Primitives.FeederOM, New})
         Inherits Groups.BasicGroup(Of SourceType)
         Implements Primitives.LayoutOM
 #Region "COPY AND MOVE"
-        ''' <summary>
-        ''' _pad_for_copy is consumed once and then cleared. It becomes the only padding entry.
-        ''' Downstream paddings are reset whenever a group exists, even when no pad was pending.
-        ''' </summary>
-        Public Overridable Sub _reset_conductor_padding() Implements Primitives.LayoutOM._reset_conductor_padding
-            If Not Me.Group Is Nothing Then
-                Dim key As PaddingKey = _retrieve_key(Me.Group)
-                If Not _pad_for_copy Is Nothing And Not key Is Nothing Then
-                    _check_undo()
-                    _conductor_padding.Clear()
-                    _conductor_padding(key) = New MiviTro.Geometry.gPoint(_pad_for_copy)
-                    _pad_for_copy = Nothing
-                End If
-                _reset_downstream_conductor_paddings()
-            End If
-        End Sub
 
         ''' <summary>
         ''' The pad is corrected on a new point and written back into the existing point. Every
@@ -70,25 +54,6 @@ Namespace Layouts
         End Sub
 
         ''' <summary>
-        ''' The side is computed before the pad check, so this board must be found in its parent.
-        ''' The stored pad is corrected for that side.
-        ''' </summary>
-        Public Overridable Sub _reset_conductor_padding_with_reorientation() Implements Primitives.LayoutOM._reset_conductor_padding_with_reorientation
-            Dim _parent As Primitives.LayoutOM = Me.Group
-            If Not _parent Is Nothing Then
-                Dim key As PaddingKey = _retrieve_key(_parent)
-                Dim _side As Algo.Relative = _parent(_parent._side(_parent._index_of(Me)))
-                If Not _pad_for_copy Is Nothing And Not key Is Nothing Then
-                    _check_undo()
-                    _conductor_padding.Clear()
-                    _conductor_padding(key) = _corrected_conductor_padding_orientations(New MiviTro.Geometry.gPoint(_pad_for_copy), _side)
-                    _pad_for_copy = Nothing
-                End If
-                _reset_downstream_conductor_paddings()
-            End If
-        End Sub
-
-        ''' <summary>
         ''' The restricted padding is only staged here. It is applied by the next
         ''' _reset_conductor_padding or _reset_conductor_padding_with_reorientation.
         ''' </summary>
@@ -99,7 +64,7 @@ Namespace Layouts
         ''' <summary>
         ''' Replaces the whole padding dictionary, with undo recorded first.
         ''' </summary>
-        Public Overridable Sub _copy_from_conductor_paddings(ByVal _circuit As Primitives.LayoutOM, ByVal _old_ecs As MiviTro.Geometry.Matrix, ByVal _new_ecs As MiviTro.Geometry.Matrix) Implements Primitives.LayoutOM._copy_from_conductor_paddings
+        Public Overridable Sub _copy_from_conductor_paddings(ByVal _circuit As Primitives.LayoutOM, ByVal _old_ecs As MiviTro.Geometry.Matrix, ByVal _new_ecs As MiviTro.Geometry.Matrix) Implements Primitives.LayoutOM._copy_from_conductor_paddings, Primitives.LayoutOM._copy_from_conductor_paddings
             Me._check_undo()
             Me._conductor_padding = _circuit._copy_conductor_padding_dictionary()
         End Sub
@@ -154,43 +119,6 @@ Namespace Layouts
                 BasicLayout(Of SourceType).MoveElements(Me, db)
             End With
         End Sub
-
-        ''' <summary>
-        ''' The destination is resized first so that every source index is valid in it, and circuits
-        ''' keep their index. Empty slots are skipped, so gaps carry over. Device installation is
-        ''' suspended for the moves and resumed with the same token.
-        ''' </summary>
-        Public Shared Sub MoveElements(ByVal from_circuit As Primitives.LayoutOM, ByVal to_circuit As Primitives.LayoutOM)
-            Dim source_con As Groups.BasicContainer(Of Primitives.CircuitOM) = from_circuit.List
-            to_circuit.Resize(from_circuit.List.Length)
-            to_circuit.Internal._copy_devices(from_circuit.Internal)
-            Dim id As Guid = to_circuit.DisableInstallDevices()
-            Dim circ As Primitives.CircuitOM, _expanded As Boolean
-            For _index As Int32 = 0 To source_con.Length - 1 Step 1
-                circ = source_con.ActualStore(_index)
-                If Not circ Is Nothing Then
-                    Dim _dap_element As Boolean = source_con(_index)
-                    ' Membership is read before the circuit is removed from the source, so the
-                    ' expanded state carried over is the one it had there.
-                    _expanded = DirectCast(from_circuit, Primitives.CircuitOM)._obtain_root_container._contains_key(circ)
-                    from_circuit._RemoveNoLayout(circ, False)
-                    ' Flagged entries are added without layout and then paged or collapsed by
-                    ' their state. Other entries go through Add.
-                    If _dap_element Then
-                        If _expanded Then
-                            to_circuit._AddNoLayout(circ, _index)
-                            to_circuit.PageInternal(_index)
-                        Else
-                            to_circuit._AddNoLayout(circ, _index)
-                            to_circuit.Collapse(_index)
-                        End If
-                    Else
-                        to_circuit.Add(circ, _index)
-                    End If
-                End If
-            Next
-            to_circuit.EnableInstallDevices(id)
-        End Sub
 #End Region
 #Region "PRE EDITION"
         Public Overridable Sub RemovePlaceHolders() Implements Primitives.LayoutOM.RemovePlaceHolders
@@ -200,10 +128,6 @@ Namespace Layouts
         End Sub
 #End Region
 #Region "CLEAN UP AND CONDITIONS"
-        Protected Sub _clean_up()
-            Me._after_modification()
-            Me.RaiseDrawConductorAbove(False)
-        End Sub
 
         ''' <summary>
         ''' Compacted mode suppresses every final circuit. Otherwise hidden circuits are laid out
@@ -308,7 +232,7 @@ Namespace Layouts
 #Region "LAYOUT"
 #Region "SEND FOR LAYOUT"
         ''' <summary>
-        ''' The TryCast result is dereferenced directly, so where must implement LayoutOM. index is
+        ''' The TryCast result is dereferenced directly, so where must implement Primitives.LayoutOM. index is
         ''' not used.
         ''' </summary>
         Protected Sub _send_board_for_layout_internal(ByVal where As Primitives.CircuitOM, ByVal index As UInt32)
@@ -413,7 +337,7 @@ Namespace Layouts
         ''' When layout is suppressed, the pending flag is set so that a later initial send runs a
         ''' full pass.
         ''' </summary>
-        Public Overridable Sub _RunLayout(Optional ByVal _final_circuits As Boolean = True)
+        Public Overridable Sub _RunLayout(Optional ByVal _final_circuits As Boolean = True) Implements Primitives.LayoutOM._RunLayout, Primitives.LayoutOM._RunLayout
             If Not Me._no_layout AndAlso Me._obtain_root_container() IsNot Nothing AndAlso Not Me._obtain_root_container.NoLayout Then
                 Me.RunLayoutPass(_final_circuits)
                 Me.NeedsLayout = False
@@ -422,14 +346,14 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Overridable Sub HandleAdjustment(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
+        Public Overridable Sub HandleAdjustment(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) Implements Primitives.LayoutOM.HandleAdjustment, Primitives.LayoutOM.HandleAdjustment
             If Not Me._no_layout And Not Me._obtain_root_container.NoLayout Then
                 Me._HandleAdjustment(_side)
                 Me._clean_up()
             End If
         End Sub
 
-        Public Overridable Sub HandleAdjustmentDistributionCircuits(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
+        Public Overridable Sub HandleAdjustmentDistributionCircuits(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) Implements Primitives.LayoutOM.HandleAdjustmentDistributionCircuits, Primitives.LayoutOM.HandleAdjustmentDistributionCircuits
             If Not Me._no_layout And Not Me._obtain_root_container.NoLayout Then
                 Me._HandleAdjustmentDistributionCircuits(_side)
                 Me._clean_up()
@@ -557,22 +481,6 @@ Namespace Layouts
             Next
             Return False
         End Function
-
-        ''' <summary>
-        ''' The position lock is released for layout or regrow and always ends True, whatever it was
-        ''' before.
-        ''' </summary>
-        Protected Overridable Sub _post_shift_op_layout(ByVal _regrow As Boolean, Optional ByVal _reset_ways As Boolean = True) Implements Primitives.LayoutOM._post_shift_op_layout
-            Algo._possition_locked = False
-            If Not _regrow Then
-                If _reset_ways Then Me._reset_ways()
-                Me._RunLayout()
-                Me._draw_conductors_manual_mode()
-            Else
-                Me.Regrow()
-            End If
-            Algo._possition_locked = True
-        End Sub
 
         Protected Sub _post_shift_op_orientation(ByVal _start_index As Int32, ByVal _stop_index As Int32, ByVal _step As Int32, ByVal _atoms As Groups.BasicContainer(Of Primitives.CircuitOM), ByVal _managed_switchboards As Groups.BasicContainer(Of Primitives.CircuitOM), ByVal _all_switchboards As Groups.BasicContainer(Of Primitives.CircuitOM)) Implements Primitives.LayoutOM._post_shift_op_orientation
             Dim _dependents As New System.Collections.Generic.List(Of Primitives.CircuitOM)

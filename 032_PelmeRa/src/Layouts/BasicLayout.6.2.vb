@@ -10,40 +10,20 @@ Namespace Layouts
     ''' AllSwitchboards are read with the same slot index throughout, so they must stay aligned by
     ''' position.
     ''' </summary>
-    <Serializable()> Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, New})
+    Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, New})
         Inherits BasicGroup(Of SourceType)
         Implements LayoutOM
 
 
 #Region "Shift"
 
-        ''' <summary>
-        ''' Indexes are updated before orientation, so the orientation step sees the new slot
-        ''' numbers.
-        ''' </summary>
-        Protected Overridable Sub _post_shift_op(ByVal _from_function As Object, ByVal _feeder As Object, ByVal _shift_index As Integer, ByVal _free_index As Integer, ByVal _real_index As Integer, ByVal _effective_shift_step As Integer, ByVal _atoms As BasicContainer(Of CircuitOM), ByVal _managed_switchboards As BasicContainer(Of CircuitOM), ByVal _all_switchboards As BasicContainer(Of CircuitOM))
-
-            _post_shift_op_indexes(_free_index, _real_index, _effective_shift_step, _atoms, _managed_switchboards, _all_switchboards, True)
-            _post_shift_op_orientation(_free_index, _real_index, _effective_shift_step, _atoms, _managed_switchboards, _all_switchboards)
-
-        End Sub
-
-        Protected Overridable Sub _post_move_op(ByVal _from_function As Object, ByVal _feeder As Object, ByVal _shift_index As Integer, ByVal _free_index As Integer, ByVal _real_index As Integer, ByVal _effective_shift_step As Integer, ByVal _atoms As BasicContainer(Of CircuitOM), ByVal _managed_switchboards As BasicContainer(Of CircuitOM), ByVal _all_switchboards As BasicContainer(Of CircuitOM))
-
-            _post_shift_op(_from_function, _feeder, _shift_index, _free_index, _real_index, _effective_shift_step, _atoms, _managed_switchboards, _all_switchboards)
-            ' Coordinates are reset only after the shift has renumbered the slots, and switchboard
-            ' indexes after that, so each follows the new order.
-            List._reset_coords_no_order(0, Nothing)
-            _reset_switchboards_indexes(True)
-
-        End Sub
 
         Protected Overridable Function _find_node_index_for_shift(ByVal _free_index As Integer, ByVal _atoms As BasicContainer(Of CircuitOM)) As Object
             Return _find_node_index_from_real_index(_free_index, Nothing)
 
         End Function
 
-        Public Overridable Function _shift_up(ByVal _node As element) As Boolean
+        Public Overridable Function _shift_up(ByVal _node As element) As Boolean Implements Primitives.LayoutOM._shift_up
             Dim _operation_valid As Boolean
             Dim _signed_step As Integer
 
@@ -187,7 +167,7 @@ Namespace Layouts
         ''' Same sequence as _shift_up, except the step is +1 over the whole atom range, and the
         ''' device shift never gets the moved-body flag.
         ''' </summary>
-        Public Overridable Function _shift_down(ByVal _node As element) As Boolean
+        Public Overridable Function _shift_down(ByVal _node As element) As Boolean Implements Primitives.LayoutOM._shift_down
             Dim _operation_valid As Boolean
             Dim _start_index As Integer
             Dim _stop_index As Integer
@@ -271,7 +251,7 @@ Namespace Layouts
         ''' Nothing is recomputed while _no_regrow is set or the root container is copying or adding
         ''' multiple sources.
         ''' </summary>
-        Public Overridable Sub Regrow()
+        Public Overridable Sub Regrow() Implements Primitives.ExposedLayoutOM.Regrow
             If _no_regrow Then Exit Sub
             If RootContainer.CopyingAddingMultiSources Then Exit Sub
             _Regrow()
@@ -366,20 +346,6 @@ Namespace Layouts
         End Function
 
         ''' <summary>
-        ''' Returns the first test in the same certificate, other than dbt itself and not deleted,
-        ''' whose board name matches the circuit's tree node name. With duplicate names, the earlier
-        ''' test wins.
-        ''' </summary>
-        Public Function getUKFormsDBTestInternal(ByVal s As CircuitOM, ByVal dbt As DBTest) As ElectricalOMCommon.DBTest
-            For Each t As ElectricalOMCommon.DBTest In dbt.Certificate.DBTests
-                If t IsNot dbt AndAlso t.db IsNot Nothing AndAlso Not t.Deleted AndAlso t.db.Name = s.TreeNode.Name Then
-                    Return t
-                End If
-            Next
-            Return Nothing
-        End Function
-
-        ''' <summary>
         ''' Sources are read in a fixed order: sub-boards, then the next board, then the previous
         ''' one.
         ''' </summary>
@@ -397,85 +363,10 @@ Namespace Layouts
                 End If
             End If
         End Sub
-
-        ''' <summary>
-        ''' Copies history rows keyed by ElementKey. Rows without a key are skipped.
-        ''' </summary>
-        Public Sub SetUKFormsInternal(ByVal s As CircuitOM, ByVal dbt As ElectricalOMCommon.DBTest)
-            If dbt.Certificate.DBTests_History.ContainsKey(s.TreeNode.Name) Then
-                For Each row As ElectricalOMCommon.DBRow In dbt.Certificate.DBTests_History(s.TreeNode.Name).DBRows
-                    If row.ElementKey IsNot Nothing Then
-                        ' An existing key is kept, so the first source to supply a key wins.
-                        If Not dbt.HistoryDBRows.ContainsKey(row.ElementKey) Then
-                            dbt.HistoryDBRows.Add(row.ElementKey, row)
-                        End If
-                    End If
-                Next
-            End If
-        End Sub
-
-        ''' <summary>
-        ''' Switchboards and untethered layouts are left out of the atom pass. Tethered managed
-        ''' switchboards move in the second pass instead.
-        ''' </summary>
-        Public Sub Layout(ByVal x As Double, ByVal y As Double) Implements LayoutOM.Layout
-            Dim ff As gPoint = New gPoint(x, y)
-            For Each c As CircuitOM In (From _circuit As CircuitOM In Atoms Where Not TypeOf (_circuit) Is SwitchBoardOM AndAlso (TypeOf (_circuit) IsNot LayoutOM OrElse (Not DirectCast(_circuit, LayoutOM).Untethered)))
-                _layout_internal(c, ff)
-            Next
-
-            For Each m As LayoutOM In ManagedSwitchboards
-                If m.Untethered Then Continue For
-                _layout_internal(m, ff)
-            Next
-            ' Conductors are drawn after every origin has moved, so they join the new positions.
-            _draw_conductors_switchboards_alt()
-        End Sub
-
-        Public Sub QuickLayout(ByVal x As Double, y As Double) Implements LayoutOM.QuickLayout
-            Dim ff As gPoint = New gPoint(x, y)
-            For Each c As CircuitOM In (From _circuit As CircuitOM In Atoms Where Not TypeOf (_circuit) Is SwitchBoardOM AndAlso (TypeOf (_circuit) IsNot LayoutOM OrElse (Not DirectCast(_circuit, LayoutOM).Untethered)))
-                _quick_layout_internal(c, ff)
-            Next
-
-            For Each m As LayoutOM In ManagedSwitchboards
-                If m.Untethered Then Continue For
-                _quick_layout_internal(m, ff)
-            Next
-            _draw_conductors_switchboards()
-        End Sub
 #End Region
 
 #Region "Managed Dbs"
 
-        ''' <summary>
-        ''' One point gives itself and a zero extent. Two points give their average and their
-        ''' difference: (0,0) and (4,2) give mid (2,1) and extent (-4,-2). Three points give the
-        ''' centroid and first minus last.
-        ''' </summary>
-        Protected Sub _midpoint(ByRef extent As gPoint, ByRef _mid As gPoint, ByVal _pts() As gPoint)
-            Select Case _pts.Length
-                Case 1
-                    _mid = _pts(0)
-                    extent = New gPoint
-                Case 2
-                    _mid = (_pts(0) + _pts(1)) / 2
-                    extent = _pts(0) - _pts(1)
-                Case 3
-                    _mid = (_pts(0) + _pts(1) + _pts(2)) / 3
-                    extent = _pts(0) - _pts(2)
-                ' Any other count zeroes the midpoint and leaves extent as passed in.
-                Case Else
-                    _mid = New gPoint
-            End Select
-        End Sub
-
-        ''' <summary>
-        ''' Only tethered layouts on this layer are managed.
-        ''' </summary>
-        Protected Function _condition_for_management(ByVal _circuit As LayoutOM) As Boolean Implements LayoutOM._condition_for_management
-            Return _circuit.Layer Is Me.Layer AndAlso (Not _circuit.Untethered)
-        End Function
 
         ''' <summary>
         ''' Merges an extension's own managed boards and pairs into the caller's lists, always at
@@ -489,57 +380,6 @@ Namespace Layouts
             For Each t As Algo.Triplet In _ext_pairs
                 _pairs.Add(t)
             Next
-        End Function
-
-        ''' <summary>
-        ''' Replaces _pairs with a new list, so anything the caller held in it is discarded. Each
-        ''' pair records this layout, the board and its slot plus _offset; slot 2 at offset 10 gives
-        ''' 12.
-        ''' </summary>
-        Public Overridable Function _obtain_managed_dbs_internal(ByVal _atoms As BasicContainer(Of CircuitOM), ByVal _switchboards As BasicContainer(Of CircuitOM), ByRef _pairs As List(Of Algo.Triplet), ByVal _inclusive As Boolean, ByVal _offset As UInteger) As IEnumerable(Of CircuitOM)
-            Dim _ret As New List(Of CircuitOM)
-            _pairs = New List(Of Algo.Triplet)
-            Dim _switchboard As SwitchBoardOM
-            Dim b_omat As LayoutOM
-
-            For ll As Integer = 0 To _atoms.Length - 1
-                b_omat = TryCast(_atoms.ActualModules(ll), LayoutOM)
-                If b_omat IsNot Nothing And (Not TypeOf (b_omat) Is SwitchBoardOM) AndAlso _condition_for_management(b_omat) Then
-                    If b_omat._acting_extension Then
-                        _obtain_managed_dbs_from_extension(b_omat, _ret, _pairs, _inclusive)
-                    Else
-                        _pairs.Add(New Algo.Triplet(Me, b_omat, ll + _offset))
-                        _ret.Add(b_omat)
-
-                    End If
-                Else
-                    ' The switchboard container can be shorter than the atoms, so slots past its
-                    ' end are skipped.
-                    If _switchboards.ActualModules.Length > ll Then
-                        b_omat = _switchboards.ActualModules(ll)
-                        If b_omat IsNot Nothing AndAlso _condition_for_management(b_omat) Then
-                            If b_omat._acting_extension Then
-                                _obtain_managed_dbs_from_extension(b_omat, _ret, _pairs, _inclusive)
-                            Else
-                                _switchboard = b_omat
-                                _ret.Add(b_omat)
-                                ' Non-inclusive mode takes the switchboard's own pairs. Inclusive
-                                ' mode adds this slot's pair plus the boards coupled on its left
-                                ' and right.
-                                If Not _inclusive Then
-                                    _pairs.AddRange(_switchboard._obtain_managed_pairs(Me, False))
-                                Else
-                                    _pairs.Add(New Algo.Triplet(Me, b_omat, ll + _offset))
-                                    _switchboard._add_from_coupled_switchboards_left(_pairs, _ret, Me, False)
-                                    _switchboard._add_from_coupled_switchboards_right(_pairs, _ret, Me, False)
-                                End If
-                            End If
-                        End If
-                    End If
-                End If
-
-            Next
-            Return _ret
         End Function
 
         Public Overridable Function _obtain_managed_dbs(ByVal _atoms As BasicContainer(Of CircuitOM), ByVal _switchboards As BasicContainer(Of CircuitOM), ByRef _pairs As List(Of Algo.Triplet), ByVal _inclusive As Boolean, ByVal _offset As UInteger) As IEnumerable(Of CircuitOM) Implements LayoutOM._obtain_managed_dbs
@@ -652,28 +492,10 @@ Namespace Layouts
 
 #End Region
 
-        ''' <summary>
-        ''' Base and switchboard containers collapse and expand at the same index to keep them
-        ''' aligned.
-        ''' </summary>
-        Public Overrides Sub Collapse(idx As UInteger)
-            MyBase.Collapse(idx)
-            CollapseSwitchboard(idx)
-        End Sub
 
-        Public Overrides Sub Expand(idx As UInteger)
-            MyBase.Expand(idx)
-            ExpandSwitchboard(idx)
-        End Sub
-
-        Public Overrides Sub CollapseContainer(ByVal idx As UInteger)
+        Public Overrides Sub CollapseContainer(ByVal idx As UInteger) Implements Primitives.GroupOM.CollapseContainer
             MyBase.CollapseContainer(idx)
             MyBase.CollapseContainerSwitchboard(idx)
-        End Sub
-
-        Public Overrides Sub ExpandContainer(ByVal idx As UInteger)
-            MyBase.ExpandContainer(idx)
-            MyBase.ExpandContainerSwitchboard(idx)
         End Sub
 
     End Class

@@ -3,7 +3,7 @@ Imports PelmeRa.Groups
 Imports PelmeRa.Primitives
 
 Namespace Layouts
-    <Serializable>
+    
     Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, New})
         Inherits BasicGroup(Of SourceType)
         Implements LayoutOM
@@ -536,13 +536,6 @@ _pad_resolved:
 #End Region
 
 #Region "Hidden circuits"
-        Public Overridable Function _empty_ways_visible() As Boolean
-            Return True And Not CompactedMode
-        End Function
-
-        Protected Function _condition_to_hide_circuit(_final_circuit As Boolean)
-            Return _final_circuit And CompactedMode
-        End Function
 
         Protected Function _condition_to_hide_final_circuit(_circuit As CircuitOM)
             ' The circuit's TreeNode must be an element. A forced display always shows the

@@ -7,8 +7,8 @@ Imports PelmeRa.VDFTypes.PowerSource
 
 
 Namespace Layouts
-    <Serializable()>
-    Public MustInherit Class BasicLayout(Of SourceType As {PelmeRa.Primitives.FeederOM, Class, New})
+    
+    Partial Public MustInherit Class BasicLayout(Of SourceType As {PelmeRa.Primitives.FeederOM, Class, New})
         Inherits PelmeRa.Groups.BasicGroup(Of SourceType)
         Implements Primitives.LayoutOM, ISerializable
 
@@ -17,7 +17,7 @@ Namespace Layouts
         ''' Switchboards are redirected to the central switchboard of their active switchboard, so
         ''' the post-op runs there and not on the individual section.
         ''' </summary>
-        Public Sub _call_downstream_change_of_index_post_op()
+        Public Sub _call_downstream_change_of_index_post_op() Implements LayoutOM._call_downstream_change_of_index_post_op
             For Each _position As PelmeRa.Groups.PositionInformation In Me._position_information(False)
                 If (_position._circuit IsNot Nothing) Then
 
@@ -57,26 +57,6 @@ Namespace Layouts
             Me._recreate_conductor_padding()
             Me._handle_change_of_index_post_op()
         End Sub
-
-        ''' <summary>
-        ''' A lone non-switchboard supply counts as zero switches unless the board is coupled before
-        ''' or after. For example, 3 supplies give 3, 1 uncoupled supply gives 0, and 1 coupled
-        ''' supply gives 1.
-        ''' </summary>
-        Public Function _number_of_switches_from_sb(ByVal _sb As Primitives.SwitchBoardOM) As UInteger Implements Primitives.LayoutOM._number_of_switches_from_sb
-            Dim _number As Integer = _sb.Supplies.Store.Where(Function(_cir) Not TypeOf _cir Is SwitchBoardOM).Count
-            If (_number > 1 Or _sb._coupled_previously Or _sb._coupled_after) Then
-                Return CUInt(_number)
-            Else
-                Return 0
-            End If
-        End Function
-        Protected Overridable Function _find_number_of_switches_internal(Optional ByVal _side As PelmeRa.VDFTypes.FeederSide = FeederSide.One)
-            Dim _list As IEnumerable(Of CircuitOM) = Me._obtain_managed_dbs(Nothing, _side, True)
-            Dim _number_of_switches
-            Me._switches_from_list(_list, _number_of_switches)
-            Return _number_of_switches
-        End Function
         ''' <summary>
         ''' The count is added to the ByRef argument and never reset, so the caller must start it at
         ''' the desired base.
@@ -124,7 +104,7 @@ Namespace Layouts
             Return _number_of_modules
         End Function
 
-        Protected Overridable Function _retrieve_number_of_modules(Optional ByVal _side As PelmeRa.VDFTypes.FeederSide = FeederSide.One) As UInteger
+        Protected Overridable Function _retrieve_number_of_modules(Optional ByVal _side As PelmeRa.VDFTypes.FeederSide = FeederSide.One) As UInteger Implements Primitives.LayoutOM._retrieve_number_of_modules
             Return Me._obtain_all_dbs_for_supply_side_padding(_side).Count
         End Function
         Private Function _retrieve_number_of_modules_Alias(ByVal _side As PelmeRa.VDFTypes.FeederSide) As UInteger Implements Primitives.LayoutOM._retrieve_number_of_modules
@@ -201,7 +181,7 @@ Namespace Layouts
         ''' The index is read before the base removal, and the side is then taken from it. Regrow
         ''' takes priority over a full layout run, which takes priority over a simple adjustment.
         ''' </summary>
-        Public Overrides Sub _Remove(ByVal where As Primitives.CircuitOM, Optional ByVal dispose As Boolean = True)
+        Public Overrides Sub _Remove(ByVal where As Primitives.CircuitOM, Optional ByVal dispose As Boolean = True) Implements Primitives.LayoutOM._Remove
 
             Me._check_undo()
             Dim _index As Integer = Me._index_of(where)
@@ -217,43 +197,14 @@ Namespace Layouts
 
 
         End Sub
-        ''' <summary>
-        ''' Sections are re-evaluated after a switchboard leaves, but not while the root is changing
-        ''' the active supply.
-        ''' </summary>
-        Public Overrides Sub _Remove(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger, Optional ByVal dispose As Boolean = True)
 
-            Me._check_undo()
-            MyBase._Remove(where, idx, dispose)
-
-            If (TypeOf where Is SwitchBoardOM) Then
-                Dim _root As RootContainer = Me._obtain_root_container
-                If (_root IsNot Nothing) Then
-                    If (Not _root._changing_active_supply) Then
-                        DirectCast(where, SwitchBoardOM)._condition_for_sections()
-                    End If
-                End If
-            End If
-
-            Dim _side As FeederSide = Me._side(idx)
-            If (Me._condition_for_regrow_on_removal(where)) Then
-                Me.Regrow()
-            ElseIf (Me._determine_run_layout_after_removal(where)) Then
-                Me._RunLayout(_side, True)
-            Else
-                Me.HandleAdjustment(_side)
-            End If
-
-
-        End Sub
-
-        Public Overrides Sub _Paste(ByVal where As Primitives.CircuitOM)
+        Public Overrides Sub _Paste(ByVal where As Primitives.CircuitOM) Implements Primitives.LayoutOM._Paste
 
             Me._check_undo()
             MyBase._Paste(where)
             Me._SendForInitialLayout(where)
         End Sub
-        Public Overrides Sub _Paste(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger)
+        Public Overrides Sub _Paste(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger) Implements Primitives.LayoutOM._Paste
             Me._check_undo()
             MyBase._Paste(where, idx)
             Me._SendForInitialLayout(where, idx)
@@ -295,54 +246,16 @@ Namespace Layouts
         End Sub
 
         ''' <summary>
-        ''' The NoLayout variants record undo but skip all layout, so the caller must lay out
-        ''' afterwards.
-        ''' </summary>
-        Public Overridable Function _AddNoLayout(ByVal where As Primitives.CircuitOM) As UInteger
-            Me._check_undo()
-            Return MyBase._Add(where)
-        End Function
-        Public Overridable Sub _AddNoLayout(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger)
-            Me._check_undo()
-            MyBase._Add(where, idx)
-        End Sub
-
-        ''' <summary>
         ''' Copies only into an empty slot. An occupied slot is left as is, with no undo entry and
         ''' no padding change.
         ''' </summary>
-        Public Overrides Sub _AddCopy(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger)
+        Public Overrides Sub _AddCopy(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger) Implements Primitives.LayoutOM._AddCopy
             If (Me.Atoms(idx) Is Nothing) Then
                 Me._check_undo()
                 MyBase._AddCopy(where, idx)
                 Me._padding_adjustment_handler()
             End If
 
-        End Sub
-        Public Overridable Sub _RemoveNoLayout(ByVal where As Primitives.CircuitOM, Optional ByVal dispose As Boolean = True)
-            Me._check_undo()
-            MyBase._Remove(where, dispose)
-
-        End Sub
-        Public Overridable Sub _RemoveNoLayout(ByVal where As Primitives.CircuitOM, ByVal index As UInteger, Optional ByVal dispose As Boolean = True)
-            Me._check_undo()
-            MyBase._Remove(where, index, dispose)
-        End Sub
-        Public Overridable Sub _PasteNoLayout(ByVal where As Primitives.CircuitOM)
-            Me._check_undo()
-            MyBase._Paste(where)
-        End Sub
-        Public Overridable Sub _PasteNoLayout(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger)
-            Me._check_undo()
-            MyBase._Paste(where, idx)
-        End Sub
-        Public Sub _CutNoLayout(ByVal where As Primitives.CircuitOM)
-            Me._check_undo()
-            MyBase._Cut(where)
-        End Sub
-        Public Sub _CutNoLayout(ByVal where As Primitives.CircuitOM, ByVal index As UInteger)
-            Me._check_undo()
-            MyBase._Cut(where)
         End Sub
 
         Public Overrides Property Origin(Optional _cond As Boolean = False) As gPoint
@@ -358,41 +271,6 @@ Namespace Layouts
                 End If
             End Set
         End Property
-        ''' <summary>
-        ''' Unlike Origin, this setter has no equality check and always writes.
-        ''' </summary>
-        Public Property _Origin As gPoint Implements Primitives.LayoutOM._Origin
-            Get
-                Return MyBase.Origin(False)
-            End Get
-            Set(value As gPoint)
-                MyBase.Origin(False) = value
-            End Set
-        End Property
-        ''' <summary>
-        ''' Only when the root hands out a lock are this layout and the groups below it registered
-        ''' as displaced. The returned lock must be passed to _finish_displacement.
-        ''' </summary>
-        Protected Function _begin_displacement() As System.Guid
-            Dim _root As RootContainer = Me._obtain_root_container
-            Dim _lock As Object = _root._lock_dbs_collection
-
-            If (_lock IsNot Nothing) Then
-
-
-                Dim _displaced_dbs As New Wintellect.PowerCollections.Bag(Of CircuitOM)
-                Dim _below_dbs As Primitives.ComparableBaseOM() = _root._below_groups_restricted(Me)
-                For Each _db As Primitives.ComparableBaseOM In _below_dbs
-                    _displaced_dbs.Add(_db)
-                Next
-                _displaced_dbs.Add(Me)
-
-                _root._put_displaced_dbs(_displaced_dbs, _lock)
-
-            End If
-            Return _lock
-
-        End Function
         Protected Sub _finish_displacement(ByVal _lock As System.Guid)
             Me._obtain_root_container._unlock_dbs_collection(_lock)
         End Sub
@@ -427,7 +305,7 @@ Namespace Layouts
         ''' Changes propagate upward only to a parent on the same layer, and nothing happens while
         ''' _no_layout_handler_after is set.
         ''' </summary>
-        Public Overridable Sub AfterModification()
+        Public Overridable Sub AfterModification() Implements Primitives.LayoutOM.AfterModification, Primitives.LayoutOM.AfterModification
             If (Not Me._no_layout_handler_after) Then
                 Me.Update()
                 If (_parent IsNot Nothing) Then
@@ -448,7 +326,7 @@ Namespace Layouts
             End If
 
         End Sub
-        Public Sub _notify_other_pages()
+        Public Sub _notify_other_pages() Implements Primitives.LayoutOM._notify_other_pages, Primitives.LayoutOM._notify_other_pages
             Dim _root As RootContainer = Me._obtain_root_container
             For _index As Integer = 0 To Me.Atoms.Length - 1
                 Dim _circuit As CircuitOM = Me._circuit_extended(_index, False)
@@ -552,7 +430,7 @@ Namespace Layouts
             End If
 
         End Sub
-        Public Overridable Sub _handle_cpd(ByVal node As ElectricalOMCommon.element, ByVal index As UInteger)
+        Public Overridable Sub _handle_cpd(ByVal node As ElectricalOMCommon.element, ByVal index As UInteger) Implements Primitives.LayoutOM._handle_cpd
             If (Not Me.Copying) Then
                 Dim _properties As PelmeRa.VDFTypes.LabelProperties
                 Dim _device As Object
@@ -579,10 +457,6 @@ Namespace Layouts
                 Return New PowerSource.SpecialDeviceTwo(_meter_block_name.SymbolName, _meter_block_name.getShortDescription(DirectCast(Me.TreeNode, ElectricalOMCommon.supply).EACdeviceSettings, DirectCast(Me.TreeNode, ElectricalOMCommon.supply).EACProtectionDevicePoles, DirectCast(Me.TreeNode, ElectricalOMCommon.supply).ParallelProtection, False, Nothing, False, False, True, Nothing, False))
 
             End If
-        End Function
-
-        Protected Function _obtain_special_device_three() As VDFTypes.Device
-            Return New PowerSource.SpecialDeviceThree("E2C278988EB584B86D73D366", "Meter")
         End Function
 
     End Class

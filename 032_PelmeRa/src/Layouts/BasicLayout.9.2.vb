@@ -19,8 +19,7 @@ Imports ElectricalOMCommon
 
 
 Namespace Layouts
-    <System.Serializable()> _
-    Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, New})
+    Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, New})
         Inherits PelmeRa.Groups.BasicGroup(Of SourceType)
         Implements LayoutOM, ISerializable
 
@@ -31,22 +30,16 @@ Namespace Layouts
 
 #Region "Overrides"
 
-            ''' <summary>
-            ''' Undo and Redo both make the same _perform call, so there is no separate reverse step
-            ''' and both directions rely on _perform alone.
-            ''' </summary>
-            Public Overrides Function Undo() As Boolean
-                Me._perform()
-            End Function
-            Public Overrides Function Redo() As Boolean
-                Me._perform()
-            End Function
 
 #End Region 'Overrides
 
         End Class
 
         Friend Partial Class PointProjectionComparer
+            ' State used across this class's files and declared in none of them.
+            Private DirectionX As SByte
+            Private DirectionY As SByte
+
 
             Public Function CompareAscending(ByVal first As gPoint, ByVal second As gPoint) As Integer
                 Dim firstValue, secondValue As Double

@@ -10,7 +10,7 @@ Imports MiviTro.Professional.vdCollections
 Imports MiviTro.Geometry
 
 Namespace Layouts
-<Serializable>
+
 Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, New})
     Inherits BasicGroup(Of SourceType)
     Implements LayoutOM

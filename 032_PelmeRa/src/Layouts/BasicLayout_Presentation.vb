@@ -8,71 +8,14 @@ Imports MiviTro.Geometry
 Imports MiviTro.Professional.vdObjects
 
 Namespace Layouts
-    <System.Serializable>
+    
     Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, New, Primitives.FeederOM})
         Inherits BasicGroup(Of SourceType)
         Implements Primitives.LayoutOM, System.Runtime.Serialization.ISerializable
 
-        Public Sub _shift_down_by_phase(array As Array, index As UInteger, phase As Phase)
-            ' A single phase R, S or T uses the array shift. Every other phase shifts whole ways.
-            If phase = Phase.R Or phase = Phase.S Or phase = Phase.T Then
-                Groups.Arrays._shift_array_down(array, array.Length, index)
-            Else
-                Groups.Arrays._shift_ways_down(array, array.Length, index)
-            End If
-        End Sub
-
-        Protected Sub _shift_up_by_phase(array As Array, index As UInteger, phase As Phase)
-            If phase = Phase.R Or phase = Phase.S Or phase = Phase.T Then
-                Groups.Arrays._shift_array_down(array, index, Nothing)
-            Else
-                Groups.Arrays._shift_ways_down(array, index, Nothing)
-            End If
-        End Sub
-
         Public Event RelayoutEventBefore As Primitives.LayoutOM.RelayoutEventBeforeEventHandler Implements Primitives.LayoutOM.RelayoutEventBefore
 
         Public Event RelayoutEventAfter As Primitives.LayoutOM.RelayoutEventAfterEventHandler Implements Primitives.LayoutOM.RelayoutEventAfter
-
-        Public Overridable Sub _add_conductors_below_internal(_box As Box) Implements Primitives.LayoutOM._add_conductors_below_internal
-            For Each _conductor As Primitives.ConductorOM In ConductorArray
-                If _conductor IsNot Nothing Then Algo._add_conductor_internal(_conductor, _box)
-            Next
-        End Sub
-
-        Public Overridable Sub _add_conductors_below(_box As Box) Implements Primitives.LayoutOM._add_conductors_below
-            Dim _root As Elements.RootContainer = _obtain_root_container()
-
-            If _root IsNot Nothing Then
-                Dim _objects() As Primitives.ComparableBaseOM = _root._below_groups_restricted(Me)
-                Dim _relayouts As New List(Of Primitives.CircuitOM)
-
-                For Each _object As Primitives.CircuitOM In _objects
-                    Dim _switchboard As Primitives.SwitchBoardOM = TryCast(_object, Primitives.SwitchBoardOM)
-
-                    If _switchboard IsNot Nothing Then
-                        ' Non-central boards, and boards in manual mode, are left out together
-                        ' with everything below them. Only the remaining objects add their
-                        ' conductors to the box.
-                        If Not _switchboard._is_central OrElse _object.IsManualMode Then
-                            _relayouts.Add(_object)
-
-                            For Each _relayout In _root._below_groups_restricted(_object)
-                                _relayouts.Add(_relayout)
-                            Next
-                        End If
-                    End If
-                Next
-
-                For Each _object As Object In _objects
-                    ' This board and the excluded boards are skipped, so only the remaining
-                    ' objects below add their conductors.
-                    If _object Is Me Or _relayouts.Contains(_object) Then Continue For
-
-                    _object._add_conductors_below_internal(_box)
-                Next
-            End If
-        End Sub
 
         ''' <summary>
         ''' Always False. The setter ignores the value it is given.
@@ -85,67 +28,6 @@ Namespace Layouts
 
             End Set
         End Property
-
-        Protected Sub _restore_final_circuit_to_normal_mode(_position As Groups.PositionInformation)
-            Dim _empty_circuit
-            Dim _phase As Phase
-
-            If _position._circuit IsNot Nothing Then
-                _phase = _position._circuit.Phase
-
-                ' _empty_circuit is true for a single phase R, S or T, or for no circuit at all.
-                ' In both cases only the way at the index is touched.
-                _empty_circuit = _phase = Phase.R Or _phase = Phase.S Or _phase = Phase.T
-                _position._circuit.Layer(False) = Layer(False)
-            Else
-                _empty_circuit = True
-            End If
-
-            Dim _index As UInteger = _position._internal_index
-
-            If _empty_circuit Then
-                Internal._restore_way_for_presentation(_index, _position._side)
-            ElseIf _phase = Phase.RS Then
-                Internal._restore_way_for_presentation(_index, _position._side)
-                Internal._restore_way_for_presentation(_index + 1, _position._side)
-            ElseIf _phase = Phase.TR Then
-                Internal._restore_way_for_presentation(_index, _position._side)
-                Internal._restore_way_for_presentation(_index + 2, _position._side)
-            ElseIf _phase = Phase.ST Then
-                Internal._restore_way_for_presentation(_index + 1, _position._side)
-                Internal._restore_way_for_presentation(_index + 2, _position._side)
-            ElseIf _phase = Phase.RST Then
-                Internal._restore_way_for_presentation(_index, _position._side)
-                Internal._restore_way_for_presentation(_index + 1, _position._side)
-                Internal._restore_way_for_presentation(_index + 2, _position._side)
-            End If
-        End Sub
-
-        Protected Sub _hide_position_for_presentation(_position As Groups.PositionInformation)
-            Dim _empty_circuit
-
-            If _position._circuit IsNot Nothing Then
-                Dim _phase As Phase = _position._circuit.Phase
-
-                _empty_circuit = _phase = Phase.R Or _phase = Phase.S Or _phase = Phase.T
-
-                _position._circuit.Layer(False) = _presentation_layer
-            Else
-                _empty_circuit = True
-            End If
-
-            Dim _index As UInteger = _position._internal_index
-
-            Internal._prepare_way_for_presentation(_index, _position._side)
-
-            ' Unlike restoring, hiding clears all three ways, index to index+2, for any
-            ' multi-phase circuit.
-            If Not _empty_circuit Then
-                Internal._prepare_way_for_presentation(_index + 1, _position._side)
-                Internal._prepare_way_for_presentation(_index + 2, _position._side)
-            End If
-
-        End Sub
 
         Protected Sub _restore_ways_for_presentation(_positions As List(Of PositionInformation))
             Dim _circuit As Primitives.CircuitOM
@@ -192,13 +74,6 @@ Namespace Layouts
 
             Return _layout._should_appear_in_presentation_mode()
         End Function
-
-        Protected Sub _restore_all_ways()
-            For _index As Integer = 0 To Atoms.Length - 1
-                ' Every atom's way is restored by its internal index and side, whatever its phase.
-                Internal._restore_way_for_presentation(_internal_index(_index), _side(_index))
-            Next
-        End Sub
 
         Protected Sub _clear_ways_for_presentation(_positions As List(Of PositionInformation))
             Dim _circuit As Primitives.CircuitOM
@@ -295,11 +170,6 @@ Namespace Layouts
             _presentation_layer.Frozen = True
         End Sub
 
-        Protected Sub _remove_presentation_layer()
-            _obtain_root_container()._layers.RemoveItem(_presentation_layer)
-            _presentation_layer = Nothing
-        End Sub
-
         Public Overridable Sub _return_to_normal_mode() Implements Primitives.LayoutOM._return_to_normal_mode
             If _presentation_mode Then
                 Dim _positions As List(Of PositionInformation) = _position_information(False)
@@ -335,10 +205,6 @@ Namespace Layouts
 
                 Reorientate(_matrix, False, False, True)
             End If
-        End Sub
-
-        Protected Sub _clear_supplies_for_presentation()
-
         End Sub
 
     End Class

@@ -1,5 +1,5 @@
 Namespace Layouts
-<Serializable()> Public Class _3PhMotorStarter
+<Serializable()> Partial Public Class _3PhMotorStarter
     Inherits MotorStarter(Of Groups.WaysContainerST3(Of Primitives.CircuitOM))
 
 #Region "Serialization"
@@ -221,7 +221,7 @@ End Class
 ''' A supply feeder with its circuits split into pages that are stacked beside it, with an outline
 ''' drawn around the stacks.
 ''' </summary>
-<Serializable()> Public Class SourceToStack(Of SourceType As {Class, Primitives.FeederOM, New}, ContainerType As {Groups.BasicContainer(Of Primitives.CircuitOM), New})
+<Serializable()> Partial Public Class SourceToStack(Of SourceType As {Class, Primitives.FeederOM, New}, ContainerType As {Groups.BasicContainer(Of Primitives.CircuitOM), New})
     Inherits SourceToGroup(Of SourceType, ContainerType)
 
 #Region "Stacks Outline"
@@ -266,11 +266,6 @@ End Class
         Me.Atoms = New Groups.WaysContainer(Of Primitives.CircuitOM)
     End Sub
 
-    Public Sub New()
-        _circuits_per_page = 2
-        Me.Atoms = New Groups.WaysContainer(Of Primitives.CircuitOM)
-    End Sub
-
     Public Sub New(ByVal source_kind As String)
         MyBase.New(source_kind)
         _circuits_per_page = 2
@@ -281,22 +276,9 @@ End Class
 
 #Region "Properties"
 
-    Public Overrides WriteOnly Property Displacement(Optional ByVal _cond As Boolean = False)
-        Set(ByVal value)
-            ' Always passes False to the base, whatever _cond is. The outline is rebuilt
-            ' afterwards because moving changes both boxes.
-            MyBase.Displacement(False) = value
-            _StacksOutline()
-        End Set
-    End Property
 
 #End Region
 
-    Public Overrides ReadOnly Property LayoutOrientation As Type
-        Get
-            Return (T1.GetType)
-        End Get
-    End Property
 
 #Region "Atom Management"
 
@@ -336,16 +318,6 @@ End Class
 
     Public Overrides Sub Expand(ByVal index As UInt32)
         MyBase.Expand(index)
-    End Sub
-
-    Public Overrides Sub LayoutDependentReceiver(ByVal _r As Algo.Relative)
-        ' When this layout faces the mirror of _r, the alternative receiver handling is used in
-        ' place of the base one.
-        If T1.GetType() Is Algo._mirror(_r).GetType Then
-            _DependentReceiverAlternative(_r)
-        Else
-            MyBase.LayoutDependentReceiver(_r)
-        End If
     End Sub
 
     Public Overridable Overloads Sub Resize(ByVal u As UInt32, ByVal _container As Groups.Container(Of Primitives.CircuitOM))
@@ -429,21 +401,6 @@ End Class
 
 #Region "Support"
 
-    ''' <summary>
-    ''' Removes the old outline from both the active layout and the group before building the new
-    ''' one, so repeated calls leave exactly one outline.
-    ''' </summary>
-    Private Sub _StacksOutline()
-        Me.Document.ActiveLayOut.Entities.RemoveItem(_pl)
-        Me._group.RemoveItem(_pl)
-        ' Built from the current source and group boxes, so it must follow any move or layout
-        ' change.
-        _pl = Me._pstacks_outline(Me.Source.BoundingBox, Me.BoundingBox)
-        _pl.SetUnRegisterDocument(Me.Document)
-        _pl.setDocumentDefaults()
-        Me.Document.ActiveLayOut.Entities.Add(_pl)
-        Me._group.Add(_pl)
-    End Sub
 
 #End Region
 

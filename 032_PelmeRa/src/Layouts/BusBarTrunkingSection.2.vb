@@ -16,6 +16,13 @@ Namespace Layouts
         Implements ISerializable
         Implements BusBarTrunkingSectionOM
         Implements TrunkingLayout
+        ' State used across this class's files and declared in none of them.
+        Private _suspend_tap_compaction As Boolean
+        Private _tap_pairs As Integer
+        Private _tentative_placement_pending As Boolean
+        Private _tentative_trunk_transformation As Matrix
+        Private allow_calcs As Boolean
+
         Public Property HasOccupiedSupplyBySwitchboard As Boolean Implements BusBarTrunkingSectionOM.HasOccupiedSupplyBySwitchboard
             Get
                 Return _has_occupied_supply_by_switchboard
@@ -29,11 +36,11 @@ Namespace Layouts
                 End If
             End Set
         End Property
-        Public Sub RemoveHasOccupiedSupplyBySwitchboardForCopy()
+        Public Sub RemoveHasOccupiedSupplyBySwitchboardForCopy() Implements Primitives.BusBarTrunkingSectionOM.RemoveHasOccupiedSupplyBySwitchboardForCopy
             ' Sets the field directly, with no undo record and no tap refresh.
             _has_occupied_supply_by_switchboard = False
         End Sub
-        Public Function CheckToAllowAvailableSupply() As Boolean
+        Public Function CheckToAllowAvailableSupply() As Boolean Implements Primitives.BusBarTrunkingSectionOM.CheckToAllowAvailableSupply
             Dim bln As Boolean = True
             ' True only when the section has a tree node and at most one child, and that child is
             ' a DistributionBoard flagged as BusBarTrunkingSection. A node with no children gives
@@ -296,22 +303,6 @@ Namespace Layouts
             End If
             MyBase._added_post_op_finally(node)
         End Sub
-        Protected Overridable Sub _correct_node_indexes()
-            _check_undo()
-            Dim _nodes = TreeNode.Nodes
-            ' Swaps the first two children only when neither is a trunking section. Because the
-            ' setter runs this on every change, toggling twice restores the order.
-            If _nodes.Count > 1 Then
-                Dim _node1 = _nodes(0)
-                Dim _node2 = _nodes(1)
-                Dim _db1 = _node1.ExtendedTag
-                Dim _db2 = _node2.ExtendedTag
-                If Not TypeOf _db1 Is BusBarTrunkingSectionOM AndAlso Not TypeOf _db2 Is BusBarTrunkingSectionOM Then
-                    _nodes.RemoveWithCircuit(_node1)
-                    _nodes.InsertWithCircuit(1, _node1)
-                End If
-            End If
-        End Sub
         Public Property ForceSideTwo As Boolean Implements BusBarTrunkingSectionOM.ForceSideTwo
             Get
                 Return _force_side_two
@@ -343,7 +334,7 @@ Namespace Layouts
                 _tap_pairs = info.GetValue(entry.Name, GetType(Integer))
             End If
         End Sub
-        Public Overrides Sub GetObjectData(info As SerializationInfo, context As StreamingContext)
+        Public Overrides Sub GetObjectData(info As SerializationInfo, context As StreamingContext) Implements ISerializable.GetObjectData
             MyBase.GetObjectData(info, context)
             info.AddValue("_length", _length)
             info.AddValue("_orientation", _orientation, GetType(TrunkOrientation))
@@ -457,77 +448,5 @@ Namespace Layouts
                 End If
             End Set
         End Property
-
-        Public Function _retrieve_trunking_system_origin() As BusBarTrunkingSystemOM
-            ' Walks up through nested sections to the first parent that is not a section. That
-            ' parent is cast to the trunking system.
-            Dim _trunk_parent = TryCast(_parent, BusBarTrunkingSectionOM)
-            If _trunk_parent IsNot Nothing Then
-                Return _trunk_parent._retrieve_trunking_system_origin()
-            End If
-            Return CType(_parent, BusBarTrunkingSystemOM)
-        End Function
-        Public Overrides Function _obtain_managed_dbs_internal(_atoms As BasicContainer(Of CircuitOM), _switchboards As BasicContainer(Of CircuitOM), ByRef _pairs As List(Of Triplet), _inclusive As Boolean, _offset As UInt32) As IEnumerable(Of CircuitOM)
-            Dim _all_dbs As New List(Of CircuitOM)
-            _pairs = New List(Of Triplet)
-            Dim tc As LayoutOM
-            Dim _sw As SwitchBoardOM
-            For _i As Integer = 0 To _atoms.Length - 1
-                tc = TryCast(_atoms.ActualModules(_i), LayoutOM)
-                ' Nested trunking sections are skipped entirely.
-                If TypeOf tc IsNot BusBarTrunkingSectionOM Then
-                    If tc IsNot Nothing And TryCast(tc, SwitchBoardOM) Is Nothing AndAlso _condition_for_management(tc) Then
-                        If tc._acting_extension Then
-                            _obtain_managed_dbs_from_extension(tc, _all_dbs, _pairs, _inclusive)
-                        Else
-                            ' Adding _offset makes the recorded slot index absolute rather than
-                            ' local to _atoms.
-                            _pairs.Add(New Triplet(Me, tc, _i + _offset))
-                            _all_dbs.Add(tc)
-                        End If
-                    Else
-                        ' When the atom slot holds no plain manageable layout, the switchboard at
-                        ' the same index is used instead.
-                        tc = _switchboards.ActualModules(_i)
-                        If tc IsNot Nothing AndAlso _condition_for_management(tc) AndAlso Not _laid_out_beside_through_tie(tc) Then
-                            If tc._acting_extension Then
-                                _obtain_managed_dbs_from_extension(tc, _all_dbs, _pairs, _inclusive)
-                            Else
-                                _sw = CType(tc, SwitchBoardOM)
-                                _all_dbs.Add(tc)
-                                _pairs.Add(New Triplet(Me, tc, _i + _offset))
-                                ' Coupled switchboards on both sides are gathered only in
-                                ' inclusive mode.
-                                If _inclusive Then
-                                    _sw._add_from_coupled_switchboards_left(_pairs, _all_dbs, Me, False)
-                                    _sw._add_from_coupled_switchboards_right(_pairs, _all_dbs, Me, False)
-                                End If
-                            End If
-                        End If
-                    End If
-                End If
-            Next
-            Return _all_dbs
-        End Function
-        Protected Overrides Sub _add_circuits_boxes(_b As Box, _b_for_conductors As Box, _b_no_incomer As Box)
-            'No additional action
-        End Sub
-        Public Overrides Sub _add_conductors_below(_box As Box)
-            'No below conductor is added to BusBarTrunkingSection
-        End Sub
-        Protected Overrides Sub _playout_distribution_circuits_auto_mode_extension_board(_all_dbs As IEnumerable(Of CircuitOM), _source As Object, groupbox As MiviTro.Geometry.Box, pX As Double, pY As Double)
-            ' Left and Right lay out vertically, Bottom and Top horizontally, always from side
-            ' one. Any other orientation type lays out nothing.
-            Select Case Orientation2.GetType
-                Case GetType(Left)
-                    LayoutEngine(Of Left, Vertical)._LayoutDistributionCircuitsFromSection(_all_dbs, _source, groupbox, pX, pY, VDFTypes.FeederSide.One)
-                Case GetType(Right)
-                    LayoutEngine(Of Right, Vertical)._LayoutDistributionCircuitsFromSection(_all_dbs, _source, groupbox, pX, pY, VDFTypes.FeederSide.One)
-                Case GetType(Bottom)
-                    LayoutEngine(Of Bottom, Horizontal)._LayoutDistributionCircuitsFromSection(_all_dbs, _source, groupbox, pX, pY, VDFTypes.FeederSide.One)
-                Case GetType(Top)
-                    LayoutEngine(Of Top, Horizontal)._LayoutDistributionCircuitsFromSection(_all_dbs, _source, groupbox, pX, pY, VDFTypes.FeederSide.One)
-            End Select
-        End Sub
     End Class
 End Namespace

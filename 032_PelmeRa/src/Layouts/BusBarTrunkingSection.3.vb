@@ -5,7 +5,7 @@ Imports PelmeRa.Primitives
 
 Namespace Layouts
 
-  <Serializable>
+  
   Partial Public Class BusBarTrunkingSection(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), _ContainerPair, New})
     Inherits ExtendedSourceToGroupPair(Of SourceType, ContainerType)
     Implements ISerializable, BusBarTrunkingSectionOM, TrunkingLayout
@@ -24,45 +24,6 @@ Namespace Layouts
           Algo.LayoutEngine(Of Algo.Top, Algo.Horizontal)._LayoutDistributionCircuitsFromSection(_all_dbs, _source, groupbox, pX, pY, VDFTypes.FeederSide.Two)
       End Select
     End Sub
-
-    Protected Sub _make_taps_disappear_b()
-      ' Undo is recorded before the visibility changes.
-      _check_undo()
-      Internal._make_taps_disappear_b()
-    End Sub
-
-    Protected Sub _make_taps_appear_b()
-      _check_undo()
-      Internal._make_taps_appear_b()
-    End Sub
-
-    Protected Sub _make_taps_disappear()
-      _check_undo()
-      Internal._make_taps_disappear()
-    End Sub
-
-    Protected Sub _make_taps_appear()
-      _check_undo()
-      Internal._make_taps_appear()
-    End Sub
-
-    ''' <summary>
-    ''' Determines whether side B taps should do exist, considering occupancy
-    ''' </summary>
-    ''' <returns>True if the side B taps should exist.</returns>
-    Protected Function _taps_should_appear_b() As Boolean
-      ' Side B taps depend only on the supply at HalfLength, the first slot of side Two.
-      Return _circuit(HalfLength()) IsNot Nothing
-    End Function
-
-    ''' <summary>
-    ''' Determines whether side A taps should do exist, considering occupancy
-    ''' </summary>
-    ''' <returns>True if the side A taps should exist.</returns>
-    Protected Function _taps_should_appear() As Boolean
-      ' Side A also counts a supply occupied by a switchboard, not only a circuit in slot 0.
-      Return _circuit(0) IsNot Nothing OrElse HasOccupiedSupplyBySwitchboard
-    End Function
 
     ''' <summary>
     ''' Determine the appearance of the B side taps, after the taps are set (made to disappear or appear), based on current occupancy
@@ -281,13 +242,6 @@ Namespace Layouts
       End If
     End Sub
 
-    ''' <summary>
-    ''' Determine whether the busbar trunking has available positions. Should check also the taps.
-    ''' </summary>
-    Public Function _has_available_positions() As Boolean
-      Return True
-    End Function
-
     Public Overrides Sub _NodeRemoved(node As ElectricalOMCommon.Tree.TreeNode)
       _check_undo()
       Dim _redraw As Guid
@@ -372,7 +326,7 @@ Namespace Layouts
     ''' <summary>
     ''' Reorientates a section of the bus bar trunking system, then places the whole trunking system.
     ''' </summary>
-    Public Sub _reorientate_section(_kind As LayoutModificationKind)
+    Public Sub _reorientate_section(_kind As LayoutModificationKind) Implements Primitives.BusBarTrunkingSectionOM._reorientate_section
       ' The matrix comes from TrunkOrientation as it stands before this section is reoriented.
       Dim _matrix As MiviTro.Geometry.Matrix = _matrix_from_modification_kind(_kind)
       Dim _tlayout As TrunkingLayout = DirectCast(_effective_group(), TrunkingLayout)
@@ -388,7 +342,7 @@ Namespace Layouts
     ''' allow the circuits to change sides. No limitations are set.
     ''' </summary>
     ''' <returns>boolean.</returns>
-    Public Function _can_alternate() As Boolean
+    Public Function _can_alternate() As Boolean Implements Primitives.BusBarTrunkingSectionOM._can_alternate
       ' Check whether any tap has a circuit.
       For _pair_idx As Integer = 1 To _tap_pairs - 1
         ' Pair 0 is skipped here; the supply slots 0 and HalfLength are judged by the final check.
@@ -448,7 +402,7 @@ Namespace Layouts
     ''' <summary>
     ''' Alternates sides, no limitations are set
     ''' </summary>
-    Public Overridable Sub _alternate_sides()
+    Public Overridable Sub _alternate_sides() Implements Primitives.BusBarTrunkingSectionOM._alternate_sides
       _check_undo()
       ' First swap the pairs.
       For _pair_idx As Integer = 0 To _tap_pairs - 1
@@ -495,14 +449,6 @@ Namespace Layouts
           End If
         End If
       End If
-    End Sub
-
-    ''' <summary>
-    ''' Performs the swap procedure.
-    ''' </summary>
-    Public Sub _perform_swap_procedure(Optional _spare_pages As Boolean = False)
-      ' Swaps the two supply slots, 0 and HalfLength.
-      _swap_slots(0, CInt(HalfLength()), _spare_pages)
     End Sub
 
     ' For the busbar trunking system, this should move all the taps to the bottom or to the left.

@@ -14,7 +14,7 @@ Imports MiviTro.Geometry
 #End Region
 
 Namespace Layouts
-<Serializable()> Partial Public Class BusBarTrunkingSection(Of SourceType As {New, Class, FeederOM},
+Partial Public Class BusBarTrunkingSection(Of SourceType As {New, Class, FeederOM},
             ContainerType As {New, PelmeRa.Groups.BasicContainer(Of CircuitOM),
             PelmeRa.Groups._ContainerPair})
     Inherits ExtendedSourceToGroupPair(Of SourceType, ContainerType)
@@ -235,31 +235,6 @@ Namespace Layouts
 
     End Sub
 
-    Public Sub _shift_devices(u As UInteger, [side] As FeederSide)
-        _check_undo()
-        Internal._shift_devices_down(u, [side])
-    End Sub
-
-    Protected Sub _remove_conductors_figures(u As UInteger)
-        _check_undo()
-
-
-        ' The bound is inclusive, so u = 2 removes conductors 0, 1 and 2.
-        For u0 As Integer = 0 To u
-            Conductor(u0).RemoveFigure()
-
-            Conductor(u0) = Nothing
-        Next
-    End Sub
-
-    Protected Sub _shift_conductors(u As UInteger)
-        _check_undo()
-        '##### shifting all conductors
-        _remove_conductors_figures(u)
-
-        _shift_down_by_phase(Source._conductor, u, Phase)
-    End Sub
-
 #End Region
 
 #Region "Protected Functions"
@@ -313,33 +288,6 @@ Namespace Layouts
         End If
 
         Return False
-    End Function
-
-    ''' <summary>
-    ''' Counts the nodes before the first distribution board flagged as a bus-bar section. If there
-    ''' is none, this equals the node count.
-    ''' </summary>
-    Public Function _sections_start_index() As UInt32
-        Dim _u_index As UInt32 = 0
-        For Each _node In TreeNode.Nodes
-            Dim _dbx = TryCast(_node, DistributionBoard)
-            If _dbx IsNot Nothing AndAlso _dbx.BusBarTrunkingSection Then
-                Exit For
-            Else
-                _u_index += 1
-            End If
-        Next
-
-        Return _u_index
-    End Function
-
-
-    Protected Function _section_node_index_from_real_index(idx As UInteger) As UInt32
-        ' Precondition: idx is at least HalfLength + _tap_pairs * _number. With HalfLength 6, one
-        ' tap pair and _number 3, idx 12 gives (12 - 6 - 3) / 3 = 1 plus the start index. The
-        ' division is floating point, so CUInt rounds a result that is not whole.
-        Return CUInt(CUInt(idx - Me.HalfLength - _tap_pairs * _number) / _number) +
-                _sections_start_index
     End Function
 
     Public Overrides Function _find_node_index_from_real_index(idx As UInteger,
@@ -636,34 +584,6 @@ Namespace Layouts
 
     End Function
 
-    Protected Sub _downstream_displacement(_ff As gPoint)
-        For _u = 0 To CInt(Atoms.Length) - 1
-            Dim _obj = _circuit(_u)
-            If _obj IsNot Nothing Then
-                '#########  only moves if not untethered
-                Dim _is_untethered = _circuit_untethered(_obj)
-
-                ' Untethered layouts and circuits that are not manageable keep their position.
-                If _switchboard_manageable_alt(_obj) AndAlso (_is_untethered = False) Then
-
-                    Dim _switchboard = TryCast(_obj, SwitchBoardOM)
-                    '#movement trigger activated to avoid backward orientation performances
-                    If _switchboard IsNot Nothing Then _switchboard.Movement = True
-                    CType(_obj, BaseOM)(False) += _ff
-                    _obj.Displacement(False) = _ff
-                    '##########raising coordinates only at the end to avoid double ordfering shit
-                    _obj.c_Origin = _ff
-
-                    'unlock the loop
-                    If _switchboard IsNot Nothing Then _switchboard.Movement = False
-
-                End If
-
-            End If
-
-        Next
-    End Sub
-
     Public Overrides Sub _SendForInitialLayout(where As CircuitOM, index As UInteger)
         Layout(True)
     End Sub
@@ -676,7 +596,7 @@ Namespace Layouts
 
 
     Public Sub _extend_self_bt(_dw As Double,
-                               ByRef _change As Boolean)
+                               ByRef _change As Boolean) Implements Primitives.BusBarTrunkingSectionOM._extend_self_bt
         _check_undo()
         Dim _vx As Double
         Dim _vy As Double
@@ -694,7 +614,7 @@ Namespace Layouts
     End Sub
 
     Public Sub _extend_self_tb(_dw As Double,
-                               ByRef _change As Boolean)
+                               ByRef _change As Boolean) Implements Primitives.BusBarTrunkingSectionOM._extend_self_tb
         _check_undo()
         Dim _vx As Double
         Dim _vy As Double
@@ -710,7 +630,7 @@ Namespace Layouts
     End Sub
 
     Public Sub _extend_self_lr(_dw As Double,
-                               ByRef _change As Boolean)
+                               ByRef _change As Boolean) Implements Primitives.BusBarTrunkingSectionOM._extend_self_lr
 
 
         Dim _vx As Double
@@ -729,7 +649,7 @@ Namespace Layouts
 
 
     Public Sub _extend_self_rl(_dw As Double,
-                               ByRef _change As Boolean)
+                               ByRef _change As Boolean) Implements Primitives.BusBarTrunkingSectionOM._extend_self_rl
 
         Dim _vx As Double
         Dim _vy As Double

@@ -1,7 +1,7 @@
 Imports MiviTro.Geometry
 
 Namespace Layouts
-    <Serializable>
+    
     Partial Public Class BusBarTrunkingSection(Of SourceType As {Class, Primitives.FeederOM, New}, ContainerType As {Groups.BasicContainer(Of Primitives.CircuitOM), New, Groups._ContainerPair})
         Inherits ExtendedSourceToGroupPair(Of SourceType, ContainerType)
         Implements System.Runtime.Serialization.ISerializable, Primitives.BusBarTrunkingSectionOM, Primitives.TrunkingLayout
@@ -58,54 +58,6 @@ Namespace Layouts
 #Region "Util._accessors"
         Public Function _section_length() As Double
             Return _length
-        End Function
-        ''' <summary>
-        ''' All four directions except the exact opposite of the given one. For example, LeftToRight
-        ''' yields LeftToRight, BottomToTop and TopToBottom. A new list is built on each call, so
-        ''' callers may change it.
-        ''' </summary>
-        Public Shared Function _trunks_available_from_orientation(_orientation As Primitives.TrunkOrientation) As List(Of Primitives.TrunkOrientation)
-            Dim _primes As New List(Of Primitives.TrunkOrientation) From {
-                Primitives.TrunkOrientation.LeftToRight, Primitives.TrunkOrientation.RightToLeft,
-                Primitives.TrunkOrientation.BottomToTop, Primitives.TrunkOrientation.TopToBottom
-            }
-            Select Case _orientation
-                Case Primitives.TrunkOrientation.LeftToRight
-                    _primes.Remove(Primitives.TrunkOrientation.RightToLeft)
-                Case Primitives.TrunkOrientation.RightToLeft
-                    _primes.Remove(Primitives.TrunkOrientation.LeftToRight)
-                Case Primitives.TrunkOrientation.BottomToTop
-                    _primes.Remove(Primitives.TrunkOrientation.TopToBottom)
-                Case Primitives.TrunkOrientation.TopToBottom
-                    _primes.Remove(Primitives.TrunkOrientation.BottomToTop)
-            End Select
-            Return _primes
-        End Function
-
-        ''' <summary>
-        ''' Drops both directions on the given axis and keeps the two perpendicular ones. For
-        ''' example, TopToBottom yields LeftToRight and RightToLeft.
-        ''' </summary>
-        Public Shared Function _trunks_preventing_insertion_from_orientation(_orientation As Primitives.TrunkOrientation) As List(Of Primitives.TrunkOrientation)
-            Dim _primes As New List(Of Primitives.TrunkOrientation) From {
-                Primitives.TrunkOrientation.LeftToRight, Primitives.TrunkOrientation.RightToLeft,
-                Primitives.TrunkOrientation.BottomToTop, Primitives.TrunkOrientation.TopToBottom
-            }
-            Select Case _orientation
-                Case Primitives.TrunkOrientation.LeftToRight
-                    _primes.Remove(Primitives.TrunkOrientation.LeftToRight)
-                    _primes.Remove(Primitives.TrunkOrientation.RightToLeft)
-                Case Primitives.TrunkOrientation.RightToLeft
-                    _primes.Remove(Primitives.TrunkOrientation.LeftToRight)
-                    _primes.Remove(Primitives.TrunkOrientation.RightToLeft)
-                Case Primitives.TrunkOrientation.BottomToTop
-                    _primes.Remove(Primitives.TrunkOrientation.TopToBottom)
-                    _primes.Remove(Primitives.TrunkOrientation.BottomToTop)
-                Case Primitives.TrunkOrientation.TopToBottom
-                    _primes.Remove(Primitives.TrunkOrientation.BottomToTop)
-                    _primes.Remove(Primitives.TrunkOrientation.TopToBottom)
-            End Select
-            Return _primes
         End Function
         ''' <summary>
         ''' Gives the direction that runs toward side a: Bottom gives TopToBottom, Left gives
@@ -231,12 +183,8 @@ Namespace Layouts
         Protected Function _side_a_orientation() As Algo.Relative
             Return Internal._side_a_orientation()
         End Function
-        Protected Function _side_b_orientation() As Algo.Relative
-            ' Side b is always the mirror of side a.
-            Return Algo._mirror(_side_a_orientation)
-        End Function
 
-        Protected Function _trunks_available_with_considering_circuits() As List(Of Primitives.TrunkOrientation) Implements Primitives.BusBarTrunkingSectionOM._trunks_available_with_considering_circuits
+        Protected Function _trunks_available_with_considering_circuits() As List(Of Primitives.TrunkOrientation) Implements Primitives.BusBarTrunkingSectionOM._trunks_available_with_considering_circuits, Primitives.BusBarTrunkingSectionOM._trunks_available_with_considering_circuits
             Dim _exclude As List(Of Primitives.TrunkOrientation) = _trunks_available_from_orientation(TrunkOrientation)
             Dim _step As UInteger
             Dim _trunk As Primitives.BusBarTrunkingSectionOM
@@ -272,15 +220,6 @@ Namespace Layouts
         Function _trunks_available() As List(Of Primitives.TrunkOrientation) Implements Primitives.BusBarTrunkingSectionOM._trunks_available
             Return _trunks_available_with_considering_circuits()
         End Function
-        ''' <summary>
-        ''' The section is moved by the offset, and the same offset is stored as its Displacement.
-        ''' </summary>
-        Public Overridable Sub _place_trunk(_trunk As Primitives.BusBarTrunkingSectionOM)
-            Dim _trunk_circuit As Primitives.CircuitOM = CType(_trunk, Primitives.CircuitOM)
-            Dim _default_displacement As gPoint = TrunkingHelpers._get_offset_for_placement(Internal._insert_box, _trunk_circuit.Internal, TrunkOrientation, _trunk.TrunkOrientation)
-            _trunk_circuit(False) += _default_displacement
-            _trunk_circuit.Displacement(False) = _default_displacement
-        End Sub
 
 #End Region
 
@@ -291,7 +230,7 @@ Namespace Layouts
         ''' {label, enabled}, and each starts disabled. The available list comes from the effective
         ''' group but is compared with this section's orientation.
         ''' </summary>
-        Public Sub _available_orientations(ByVal _functions As List(Of Array))
+        Public Sub _available_orientations(ByVal _functions As List(Of Array)) Implements BusBarTrunkingSectionOM._available_orientations, Primitives.BusBarTrunkingSectionOM._available_orientations
 
             Dim _rotate_left As Object() = {"Rotate left", False}
             Dim _rotate_right As Object() = {"Rotate right", False}
@@ -361,21 +300,6 @@ Namespace Layouts
 #Region "Util._composite"
 
         ''' <summary>
-        ''' Dependents, when present, are removed through the helper instead of the trunk entity
-        ''' itself. Clearing the pending flag makes a later _finalize_extension report failure.
-        ''' </summary>
-        Public Sub _remove_tentative_trunking_section()
-            If _tentative_trunk Is Nothing Then Return
-            If _tentative_trunk_dependents IsNot Nothing Then
-                TrunkingHelpers._remove_figures_to_document(_tentative_trunk_dependents, Document)
-                _tentative_trunk_dependents = Nothing
-            Else
-                Document.ActiveLayOut.Entities.RemoveItem(_tentative_trunk)
-            End If
-            _tentative_trunk = Nothing
-            _tentative_placement_pending = False
-        End Sub
-        ''' <summary>
         ''' A force of -1 picks the default from the currently available orientations. The chosen
         ''' orientation is returned through the ByRef argument. The matrix turns the current
         ''' orientation into the chosen one within Internal.ECSMatrix.
@@ -395,7 +319,7 @@ Namespace Layouts
         ''' still under creation. Otherwise this section's node is copied. The chosen node is handed
         ''' back through created_section_treenode.
         ''' </summary>
-        Public Sub _finalize_extension_alt(Optional _section As Primitives.CircuitOM = Nothing, Optional ByRef created_section_treenode As ElectricalOMCommon.DistributionBoard = Nothing, Optional preserve_for_inbetween_insertion As Boolean = False, Optional force_orientation As Integer = -1)
+        Public Sub _finalize_extension_alt(Optional _section As Primitives.CircuitOM = Nothing, Optional ByRef created_section_treenode As ElectricalOMCommon.db = Nothing, Optional preserve_for_inbetween_insertion As Boolean = False, Optional force_orientation As Integer = -1) Implements Primitives.TrunkingOM._finalize_extension_alt
             Dim _treenode As ElectricalOMCommon.Tree.TreeNode
             Dim _new_section As Primitives.CircuitOM
             Dim _additional_matrix_for_insertion As Matrix
@@ -435,7 +359,7 @@ Namespace Layouts
             created_section_treenode = _treenode
             allow_calcs = True
         End Sub
-        Public Sub _finalize_extension(Optional _section As Primitives.CircuitOM = Nothing)
+        Public Sub _finalize_extension(Optional _section As Primitives.CircuitOM = Nothing) Implements Primitives.TrunkingOM._finalize_extension
 
             ' The flag must be read before the removal, because _remove_tentative_trunking_section
             ' sets it to False.
@@ -464,7 +388,7 @@ Namespace Layouts
                 _cast.OriginalTrunkOrientation = _tentative_trunk_orientation
                 ' Only this path sets the plan prefix. _finalize_extension_alt leaves it as
                 ' copied.
-                CType(_treenode, ElectricalOMCommon.DistributionBoard)._PlanPrefix = "Section"
+                CType(_treenode, ElectricalOMCommon.db)._PlanPrefix = "Section"
                 TreeNode.Nodes.Add(_treenode)
             Else
                 MessageBox.Show("Trunking extension failed.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(262144, MessageBoxOptions))

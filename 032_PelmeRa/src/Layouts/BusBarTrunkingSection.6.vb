@@ -10,8 +10,8 @@ Imports PelmeRa.Groups.square_grouping_strategy
 Imports PelmeRa.Layouts.trunking_layout.layout_manager
 
 Namespace Layouts
-<Serializable>
-Public Class BusBarTrunkingSection(Of SourceType As {FeederOM, Class, New}, ContainerType As {BasicContainer(Of CircuitOM), _ContainerPair, New}) : Inherits ExtendedSourceToGroupPair(Of SourceType, ContainerType) : Implements BusBarTrunkingSectionOM, TrunkingLayout, ISerializable
+
+Partial Public Class BusBarTrunkingSection(Of SourceType As {FeederOM, Class, New}, ContainerType As {BasicContainer(Of CircuitOM), _ContainerPair, New}) : Inherits ExtendedSourceToGroupPair(Of SourceType, ContainerType) : Implements BusBarTrunkingSectionOM, TrunkingLayout, ISerializable
     ''' <summary>
     ''' Returns a new group of clones of the shapes in _figures, skipping Nothing entries. Each
     ''' element is converted to BaseShape, so an element of another type throws

@@ -11,13 +11,13 @@ Imports MiviTro.Render
 
 Namespace Layouts
 Partial Public Class BusBarTrunkingSection(Of SourceType As {FeederOM, Class, New}, ContainerType As {BasicContainer(Of CircuitOM), _ContainerPair, New})
-    Public ReadOnly Property TentativeTrunkOrientation As TrunkOrientation Implements TrunkingLayout.TentativeTrunkOrientation
+    Public ReadOnly Property TentativeTrunkOrientation As TrunkOrientation Implements TrunkingLayout.TentativeTrunkOrientation, Primitives.TrunkingOM.TentativeTrunkOrientation
         Get
             Return _tentative_trunk_orientation
         End Get
     End Property
 
-    Public Property TentativeTrunk As VDFTypes.BusBarTrunkingSection Implements TrunkingLayout.TentativeTrunk
+    Public Property TentativeTrunk As VDFTypes.BusBarTrunkingSection Implements TrunkingLayout.TentativeTrunk, Primitives.TrunkingOM.TentativeTrunk
         Get
             Return _tentative_trunk
         End Get
@@ -26,7 +26,7 @@ Partial Public Class BusBarTrunkingSection(Of SourceType As {FeederOM, Class, Ne
         End Set
     End Property
 
-    Public Property TentativeTrunkDependents As vdGroup Implements TrunkingLayout.TentativeTrunkDependents
+    Public Property TentativeTrunkDependents As vdGroup Implements TrunkingLayout.TentativeTrunkDependents, Primitives.TrunkingOM.TentativeTrunkDependents
         Get
             Return _tentative_trunk_dependents
         End Get
@@ -113,7 +113,7 @@ Partial Public Class BusBarTrunkingSection(Of SourceType As {FeederOM, Class, Ne
         End If
     End Sub
 
-    Public Sub _place_trunk_tentatively(_gp As gPoint) Implements TrunkingLayout._place_trunk_tentatively
+    Public Sub _place_trunk_tentatively(_gp As gPoint) Implements TrunkingLayout._place_trunk_tentatively, Primitives.TrunkingOM._place_trunk_tentatively
         ' Having dependents means an existing trunk is being moved. Otherwise a new trunk is
         ' previewed.
         If Me._tentative_trunk_dependents IsNot Nothing Then

@@ -18,32 +18,6 @@ Partial Public Class BusBarTrunkingSection(Of SourceType As {FeederOM, Class, Ne
         Return False
     End Function
 
-    ''' <summary>
-    ''' Taps always hang off both sides of a trunk.
-    ''' </summary>
-    Protected Overrides Function _condition_for_sided_arrangement() As Boolean
-        Return True
-    End Function
-
-    Public Overrides Sub _way_visibility_handler()
-
-    End Sub
-
-    Public Overrides Sub CircuitAddedHandler(u As UInteger, obj As CircuitOM, _container As BasicContainer(Of CircuitOM))
-        ' Trunk sections are positioned by _place_trunks, so they skip the base handler and the
-        ' undo check.
-        If TypeOf (obj) Is BusBarTrunkingSectionOM Then Return
-        _check_undo()
-        MyBase.CircuitAddedHandler(u, obj, _container)
-    End Sub
-
-    Public Overrides Sub ResetConnectionsHandler(u As UInteger, obj As CircuitOM, _container As BasicContainer(Of CircuitOM))
-        ' Trunk sections skip the base reset, as in CircuitAddedHandler.
-        If TypeOf (obj) Is BusBarTrunkingSectionOM Then Return
-        _check_undo()
-        MyBase.ResetConnectionsHandler(u, obj, _container)
-    End Sub
-
     Public Overridable Sub _place_trunks() Implements TrunkingLayout._place_trunks
         _check_undo()
         Dim _step As UInteger
@@ -101,59 +75,6 @@ Partial Public Class BusBarTrunkingSection(Of SourceType As {FeederOM, Class, Ne
         If _supply_index < 0 OrElse _supply_index >= _sb.Switchboards.Length Then Return False
         Return _root.TieOfSlot(TryCast(_sb.Switchboards(_supply_index), SwitchBoardOM)) IsNot Nothing
     End Function
-
-    ''' <summary>
-    ''' Same ownership test without the tie check, and _circuit is never replaced.
-    ''' </summary>
-    Protected Function _switchboard_manageable_alt(ByRef _circuit As CircuitOM) As Boolean
-        Dim _sw_board As SwitchBoardOM = TryCast(_circuit, SwitchBoardOM)
-        If _sw_board IsNot Nothing Then
-            If _sw_board.LayoutManager Is Me Then Return True
-            Return False
-        End If
-        Return True
-    End Function
-
-    Protected Sub _layout_distribution_circuit_side_one()
-        _check_undo()
-        Dim _next_distribution As LayoutOM = TryCast(_circuit(0), LayoutOM)
-        ' _switchboard_manageable can replace _next_distribution, so the code below uses the
-        ' replacement. Manual-mode boards are left where they are.
-        If _next_distribution IsNot Nothing AndAlso Me._condition_for_management(_next_distribution) AndAlso
-            Me._switchboard_manageable(_next_distribution, 0) Then
-            Dim _tap_distribution_circuits As New List(Of CircuitOM) From {_next_distribution}
-            Dim _insert_box As Box = Me.Internal.SectionBox(FeederSide.One)
-            ' Boards acting as extensions go through _place_extension instead of the auto-mode
-            ' layout.
-            If Not _next_distribution._acting_extension Then
-                If Not CType(_next_distribution, CircuitOM).IsManualMode Then
-                    Me._playout_distribution_circuits_auto_mode_extension_board(_tap_distribution_circuits, Me.Internal, _insert_box, PositionX, PositionY)
-                End If
-            Else
-                Me.Internal._place_extension(0)
-            End If
-        End If
-    End Sub
-
-    Protected Sub _layout_distribution_circuit_side_two()
-        _check_undo()
-        Dim _next_distribution As LayoutOM
-        Dim _half As UInteger = Me.HalfLength()
-        ' Side two's first slot is HalfLength.
-        _next_distribution = TryCast(_circuit(_half), LayoutOM)
-        If _next_distribution IsNot Nothing AndAlso Me._condition_for_management(_next_distribution) AndAlso
-            Me._switchboard_manageable(_next_distribution, _half) Then
-            Dim _tap_distribution_circuits As New List(Of CircuitOM) From {_next_distribution}
-            Dim _insert_box As Box = Me.Internal.SectionBox(FeederSide.Two)
-            If Not _next_distribution._acting_extension Then
-                If Not CType(_next_distribution, CircuitOM).IsManualMode Then
-                    Me._playout_distribution_circuits_auto_mode_extension_board_b(_tap_distribution_circuits, Me.Internal, _insert_box, PositionX, PositionY)
-                End If
-            Else
-                Me.Internal._place_extension(0, FeederSide.Two)
-            End If
-        End If
-    End Sub
 
     Protected Sub _layout_distribution_circuit(who As CircuitOM)
         If Not who.IsManualMode Then

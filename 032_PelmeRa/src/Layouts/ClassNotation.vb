@@ -1,5 +1,5 @@
 #Region "Imports"
-Imports Algo
+Imports PelmeRa.Layouts.Algo
 Imports System.Runtime.Serialization
 Imports PelmeRa.Elements
 Imports PelmeRa.Groups
@@ -15,40 +15,15 @@ Namespace Layouts
     ''' Pair of source groups built on FeederPair. ContainerType must be a container pair with a
     ''' public parameterless constructor.
     ''' </summary>
-    <Serializable()> Public Class ClosedSourceToGroupPair(Of ContainerType As {BasicContainer(Of CircuitOM), _ContainerPair, New})
+    <Serializable()> Partial Public Class ClosedSourceToGroupPair(Of ContainerType As {BasicContainer(Of CircuitOM), _ContainerPair, New})
         Inherits ExtendedSourceToGroupPair(Of FeederPair, ContainerType)
 
 
 #Region "Serialization"
 
-        Public Overrides Overloads Sub GetObjectData(info As SerializationInfo, context As StreamingContext)
-            MyBase.GetObjectData(info, context)
-
-
-        End Sub
-        Public Sub New(info As SerializationInfo, context As StreamingContext)
-            MyBase.New(info, context)
-
-        End Sub
 
 #End Region
 
-        Public Sub New(source_kind As String)
-            MyBase.New(source_kind)
-        End Sub
-        Public Sub New(source_kind As String, T1 As Algo.Relative)
-            MyBase.New(source_kind, T1)
-
-        End Sub
-
-        Public Sub New(cp As ClosedSourceToGroupPair(Of ContainerType), _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-
-        End Sub
-
-        Public Sub New(cp As ClosedSourceToGroupPair(Of ContainerType))
-            MyBase.New(cp)
-        End Sub
 
 
     End Class
@@ -57,62 +32,14 @@ Namespace Layouts
     ''' Power source whose feeders are BasicFeeder drawn with GraphicKind over a PolyLine. Label
     ''' edits on feeder side Two are handled as the high-voltage side.
     ''' </summary>
-    <Serializable()> Public Class PowerSource(Of GraphicKind As {New, BaseShape, Manager}, ContainerType As {BasicContainer(Of CircuitOM), New})
+    Partial Public Class PowerSource(Of GraphicKind As {New, BaseShape, Manager}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits SourceToGroup(Of BasicFeeder(Of GraphicKind, VDFTypes.PolyLine), ContainerType)
 
 
 #Region "Serialization"
-        Public Overrides Overloads Sub GetObjectData(info As SerializationInfo, context As StreamingContext)
-            MyBase.GetObjectData(info, context)
-
-        End Sub
-        Public Sub New(info As SerializationInfo, context As StreamingContext)
-            MyBase.New(info, context)
-
-
-        End Sub
 
 #End Region
 
-        Public Sub New()
-            MyBase.New()
-        End Sub
-
-        Public Sub New(kind As String)
-            MyBase.New(kind)
-        End Sub
-
-        Public Sub New(kind As String, _T1 As Algo.Relative)
-            MyBase.New(kind, _T1)
-        End Sub
-
-        Public Sub New(cp As PowerSource(Of GraphicKind, ContainerType))
-            MyBase.New(cp)
-
-        End Sub
-
-
-        Public Sub New(cp As PowerSource(Of GraphicKind, ContainerType), _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-
-
-        End Sub
-
-
-        Public Overrides Sub Kind(_old As UInt32, _new As UInt32)
-
-        End Sub
-
-
-        Public Overrides Property Document As vdObjects.vdDocument
-            Get
-                Return MyBase.Document
-            End Get
-            Set(value As vdObjects.vdDocument)
-                MyBase.Document = value
-
-            End Set
-        End Property
 
 
 #Region " Ways Reposition "
@@ -126,14 +53,6 @@ Namespace Layouts
 
 #End Region
 
-        ''' <summary>
-        ''' A power source is its own supply.
-        ''' </summary>
-        Public Overrides ReadOnly Property Supply As CircuitOM
-            Get
-                Return Me
-            End Get
-        End Property
 
 
 #Region " Change External Device label Orientation "
@@ -172,38 +91,6 @@ Namespace Layouts
                 MyBase.ChangeExternalDeviceLabelOrientationAt(_grip_selection(1), _grip_selection(2))
 
             End If
-        End Sub
-
-
-        Public Overrides Function ExternalDeviceLabelLocation(_grip_selection() As Object)
-
-            If Me.IsHVSide(_grip_selection) Then
-
-                Return Internal._external_device_label_location(_grip_selection(1),
-                                                              _grip_selection(2),
-                                                              VDFTypes.FeederSide.Two)
-
-            Else
-                Return MyBase.ExternalDeviceLabelLocation(_grip_selection)
-
-            End If
-
-        End Function
-
-        Public Overrides Sub MoveExternalDeviceLabelAt(_grip_selection() As Object, _cursor_pos As gPoint)
-
-            If Me.IsHVSide(_grip_selection) Then
-
-                _check_undo()
-                _do_undo(Source, "MoveExternalDeviceLabelAt", _grip_selection(1), _grip_selection(2), _cursor_pos, VDFTypes.FeederSide.Two)
-
-
-            Else
-                ' The non-high-voltage move is still recorded for undo, but without _check_undo
-                ' and without a side argument.
-                _do_undo(Source, "MoveExternalDeviceLabelAt", _grip_selection(1), _grip_selection(2), _cursor_pos)
-            End If
-
         End Sub
 
 #End Region

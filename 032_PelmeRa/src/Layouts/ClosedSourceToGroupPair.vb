@@ -8,8 +8,8 @@ Namespace Layouts
 ''' _ContainerPair with a parameterless constructor. It adds no fields, so every constructor only
 ''' forwards.
 ''' </summary>
-<Serializable>
-Public Class ClosedSourceToGroupPair(Of ContainerType As {BasicContainer(Of Primitives.CircuitOM), Groups._ContainerPair, New})
+
+Partial Public Class ClosedSourceToGroupPair(Of ContainerType As {BasicContainer(Of Primitives.CircuitOM), Groups._ContainerPair, New})
     Inherits ExtendedSourceToGroupPair(Of FeederPair, ContainerType)
 
 

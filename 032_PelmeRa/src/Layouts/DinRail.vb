@@ -1,5 +1,5 @@
 Imports System.Runtime.Serialization
-Imports Algo
+Imports PelmeRa.Layouts.Algo
 Imports PelmeRa.Elements
 
 Namespace Layouts
@@ -7,27 +7,11 @@ Namespace Layouts
   ''' Layout for circuits comming from a feeder and going to
   ''' </summary>
   <Serializable()>
-  Public Class DinRail(Of ContainerType As {New, Groups.BasicContainer(Of Primitives.CircuitOM)})
+  Partial Public Class DinRail(Of ContainerType As {New, Groups.BasicContainer(Of Primitives.CircuitOM)})
     Inherits ExtendedSourceToGroup(Of Feeder, ContainerType)
-
-    ''' <summary>
-    ''' Serialize the layout
-    ''' </summary>
-    Public Overrides Sub GetObjectData(info As SerializationInfo, context As StreamingContext)
-      ' DinRail adds no fields of its own, so the base data is all that needs writing.
-      MyBase.GetObjectData(info, context)
-    End Sub
 
 #Region "Constructors"
 
-    ''' <summary>
-    ''' Deserialize the layout
-    ''' </summary>
-    Public Sub New(info As SerializationInfo, context As StreamingContext)
-      ' The formatter calls this constructor when restoring, and it reads back only what the base
-      ' GetObjectData wrote.
-      MyBase.New(info, context)
-    End Sub
     ''' <summary>
     ''' Simple initialization
     ''' </summary>

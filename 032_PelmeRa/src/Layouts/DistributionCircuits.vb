@@ -7,7 +7,7 @@ Imports PelmeRa.Groups
 Imports PelmeRa.VDFTypes
 
 Namespace Layouts
-    <Serializable()> Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
+    Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
         Inherits Layouts.BasicLayout(Of SourceType)
 
 #Region "PROTECTIVE_DEVICES_HELPERS"
@@ -74,10 +74,6 @@ Namespace Layouts
 #End Region
 
 
-        Protected Overrides Sub LayoutDependentDevices()
-            _LayoutDependentDevices()
-        End Sub
-
         ''' <summary>
         ''' LayoutDependentDevices always calls this with the default side One.
         ''' </summary>
@@ -99,8 +95,8 @@ Namespace Layouts
                 Else
                     ' An acting extension is reoriented even when RetainOrientation is set.
                     If (Not who.RetainOrientation) OrElse who1._acting_extension Then
-                        If TypeOf who.TreeNode Is ElectricalOMCommon.DistributionBoard Then
-                            Dim cable As ElectricalOMCommon.DistributionBoard = who.TreeNode
+                        If TypeOf who.TreeNode Is ElectricalOMCommon.db Then
+                            Dim cable As ElectricalOMCommon.db = who.TreeNode
 
                             ' The board's stored matrix is used once. Clearing
                             ' OrientationAvailable makes later passes fall back to
@@ -140,31 +136,10 @@ Namespace Layouts
 
         End Sub
 
-        Public Overrides Sub _CollapseNoLayout(index As UInt32)
-
-            ' The phase is read before Collapse so the value passed on does not depend on what the
-            ' collapse leaves at this index.
-            Dim phase As ElectricalOMCommon.Elements.Phase = _circuit(index).Phase
-            MyBase.Collapse(index)
-            _CollapseInternalNoLayout(index, phase)
-        End Sub
-
     End Class
 
-    <Serializable()> Public MustInherit Class DistributionCircuit(Of SourceType As {Class, FeederOM, New}, ContainerType As {Groups.BasicContainer(Of Primitives.CircuitOM), New})
+    Partial Public MustInherit Class DistributionCircuit(Of SourceType As {Class, FeederOM, New}, ContainerType As {Groups.BasicContainer(Of Primitives.CircuitOM), New})
         Inherits StandardLayout(Of SourceType)
-
-        Public Overrides Sub GetObjectData(info As System.Runtime.Serialization.SerializationInfo, context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-
-        ''' <summary>
-        ''' This constructor creates no containers and connects no handlers.
-        ''' _on_deserialized_callback reattaches them.
-        ''' </summary>
-        Public Sub New(info As System.Runtime.Serialization.SerializationInfo, context As System.Runtime.Serialization.StreamingContext)
-            MyBase.New(info, context)
-        End Sub
 
         Public Sub New(ByVal Doc As Object)
             MyBase.New(Doc)
@@ -202,12 +177,6 @@ Namespace Layouts
             Size()
         End Sub
 
-
-        Public Sub New(ByVal cp As DistributionCircuit(Of SourceType, ContainerType))
-            MyBase.New(cp)
-            _default_copy_constructor(cp)
-        End Sub
-
         Public Sub New(ByVal cp As DistributionCircuit(Of SourceType, ContainerType), ByVal _initialization_method As Elements.InitializationMethod)
             MyBase.New(cp, _initialization_method)
             ' For undo the containers are not rebuilt here and no handlers are connected.
@@ -234,16 +203,6 @@ Namespace Layouts
             Size()
         End Sub
 
-        Protected Overridable Sub Size()
-            _resize_graphic_extended()
-        End Sub
-
-        <Runtime.Serialization.OnDeserialized>
-        Public Sub _on_deserialized_callback(ByVal context As System.Runtime.Serialization.StreamingContext)
-
-            Me._connect_handlers()
-        End Sub
-
         Private Function _padding_lambda() As BasicContainer(Of Primitives.CircuitOM).RemovedEventHandler
             Return Sub(i As UInt32, c As Primitives.CircuitOM, con As BasicContainer(Of Primitives.CircuitOM))
                        _padding_adjustment_handler()
@@ -268,14 +227,6 @@ Namespace Layouts
                        _padding_adjustment_handler()
                    End Sub
         End Function
-
-        Private Function _length_changing_lambda() As BasicContainer(Of Primitives.CircuitOM).LengthChangingEventHandler
-            Return AddressOf _LengthChangingHandler
-        End Function
-
-        Public Overrides Sub _prepare_for_undo_redo()
-            MyBase._prepare_for_undo_redo()
-        End Sub
 
         ''' <summary>
         ''' Every call subscribes again. Calls must be paired with _disconnect_handlers, or each
@@ -349,11 +300,11 @@ Namespace Layouts
 
             ' Skipped during auto import, when the node has no tree view, or when this node is not
             ' a distribution board. Me.TreeNode itself must not be Nothing.
-            If (Not ElectricalOMCommon.GlobalData._flag_under_auto_import) AndAlso Me.TreeNode.TreeView IsNot Nothing AndAlso TypeOf Me.TreeNode Is ElectricalOMCommon.DistributionBoard Then
-                If CType(Me.TreeNode, ElectricalOMCommon.DistributionBoard).BusBarTrunkingSystem OrElse CType(Me.TreeNode, ElectricalOMCommon.DistributionBoard).BusBarTrunkingSection Then
+            If (Not ElectricalOMCommon.GlobalData._flag_under_auto_import) AndAlso Me.TreeNode.TreeView IsNot Nothing AndAlso TypeOf Me.TreeNode Is ElectricalOMCommon.db Then
+                If CType(Me.TreeNode, ElectricalOMCommon.db).BusBarTrunkingSystem OrElse CType(Me.TreeNode, ElectricalOMCommon.db).BusBarTrunkingSection Then
                     ' Only adding a busbar trunking section to a trunking system or section
                     ' triggers the recalculation.
-                    If TypeOf node Is ElectricalOMCommon.DistributionBoard AndAlso CType(node, ElectricalOMCommon.DistributionBoard).BusBarTrunkingSection Then
+                    If TypeOf node Is ElectricalOMCommon.db AndAlso CType(node, ElectricalOMCommon.db).BusBarTrunkingSection Then
                         ' The new section is selected first so the editor button acts on it.
                         ' FromCableChange is raised only for the duration of that call.
                         Me.TreeNode.TreeView.SelectedNode = node

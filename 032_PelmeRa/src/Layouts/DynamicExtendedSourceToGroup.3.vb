@@ -4,42 +4,16 @@ Imports PelmeRa.Groups
 Imports System.Runtime.Serialization
 Imports ElectricalOMCommon.Elements
 Namespace Layouts
-    <Serializable()>
+    
     Partial Public Class DynamicExtendedSourceToGroup(Of SourceType As {Class, FeederOM, New}, ContainerType As {New, BasicContainer(Of CircuitOM)})
         Inherits ExtendedSourceToGroup(Of SourceType, ContainerType)
         Implements DynamicOM
-        ''' <summary>
-        ''' GEt the object data
-        ''' </summary>
-        Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
-        Sub New(ByVal source_kind As String)
-            MyBase.New(source_kind)
-        End Sub
-        Sub New(ByVal source_kind As String, _T1 As Algo.Relative)
-            MyBase.New(source_kind, _T1)
-        End Sub
-        Sub New(ByVal cp As DynamicExtendedSourceToGroup(Of SourceType, ContainerType))
-            MyBase.New(cp)
-        End Sub
         Sub New(ByVal cp As DynamicExtendedSourceToGroup(Of SourceType, ContainerType), ByVal _initialization_method As PelmeRa.Elements.InitializationMethod)
             MyBase.New(cp, _initialization_method)
         End Sub
-        Public Overrides Function clone() As ExposedOM
-            Return New DynamicExtendedSourceToGroup(Of SourceType, ContainerType)(Me)
-        End Function
-        Public Overrides Function clone_no_children() As ExposedLayoutOM
+        Public Overrides Function clone_no_children() As ExposedLayoutOM Implements Primitives.ExposedLayoutOM.clone_no_children
             Return New DynamicExtendedSourceToGroup(Of SourceType, ContainerType)(Me, PelmeRa.Elements.InitializationMethod.Normal)
         End Function
-
-        Public Sub _shift_devices(u As UInteger, side As VDFTypes.FeederSide)
-            _check_undo()
-            Internal._shift_devices_down(u, side)
-        End Sub
         Protected Sub _remove_conductors_figures(u As UInteger)
             _check_undo()
             Dim i As Integer
@@ -50,64 +24,7 @@ Namespace Layouts
                 Conductor(i) = Nothing
             Next
         End Sub
-        Protected Sub _shift_conductors(u As UInteger)
-            _check_undo()
-            ' The figures are dropped before the source's conductors shift, so none stay drawn at
-            ' their old index.
-            _remove_conductors_figures(u)
-            _shift_down_by_phase(Source._conductor, u, Me.Phase)
-        End Sub
-        Public Function _disable_shift_down() As Guid
-            ' Only a call that finds no token stored creates one; _enable_shift_down clears the
-            ' token only for that same Guid.
-            If _disable_shift_down_guid Is Nothing Then
-                _disable_shift_down_guid = System.Guid.NewGuid
-                Return _disable_shift_down_guid
-            End If
-        End Function
-        Public Sub _enable_shift_down(_guid As Guid)
-            If _disable_shift_down_guid IsNot Nothing Then
-                If _guid.Equals(_disable_shift_down_guid) Then
-                    _disable_shift_down_guid = Nothing
-                End If
-            End If
-        End Sub
-        Protected Sub _handle_switchboards_change_of_index(_shift_index As UInteger, _number As UInteger)
-            Dim i As Integer
-            Dim sb As SwitchBoardOM
-            Dim _old_index As UInteger
-            Dim _new_index As UInteger
-            For i = _shift_index To AllSwitchboards.Length - 1 Step _number
-                sb = AllSwitchboards(i)
-                If sb IsNot Nothing Then
-                    _old_index = (i)
-                    _new_index = _old_index + _number
-                    sb._handle_change_of_index(Me, _new_index, _old_index)
-                End If
-            Next
-            _reset_switchboards_indexes(True)
-        End Sub
-        Protected Sub _correct_conductor_paddings(_shift_index As UInteger, _number As UInteger)
-            Dim ato As LayoutOM
-            Dim _new_index As UInteger
-            Dim _old_index As UInteger
-            Dim i As Integer
-            For i = _shift_index + _number To Atoms.Length - 1 Step _number ' Move down
-                ato = TryCast(Atoms(i), GroupOM)
-                If ato IsNot Nothing AndAlso TypeOf ato IsNot SwitchBoardOM Then
-                    _old_index = i
-                    _new_index = _old_index - _number
-                    ato._handle_change_of_index(Me, _old_index, _new_index)
-                End If
-            Next
-        End Sub
-        ''' <summary>
-        ''' Packing is gated on the same flag that suppresses the add and remove handlers.
-        ''' </summary>
-        Protected Function _can_shift_down() As Boolean
-            Return Not _disable_circuit_add_remove_handler
-        End Function
-        Public Overridable Sub _shift_down()
+        Public Overridable Sub _shift_down() Implements Primitives.DynamicOM._shift_down
             If _can_shift_down() Then
                 ' The position lock stays released for the whole pack or regrow and is set again
                 ' at the end.
@@ -179,10 +96,6 @@ Namespace Layouts
                 End If
                 Algo._possition_locked = True
             End If
-        End Sub
-        Public Sub _enable_and_perform_shift_down(_lock As Guid)
-            _enable_shift_down(_lock)
-            _shift_down()
         End Sub
         Protected Overridable Function _add_connection_node(ByVal _node As element) As Object
             Return False
@@ -301,73 +214,10 @@ Namespace Layouts
                 _shift_down()
             End If
         End Sub
-        Protected Overrides Sub _standard_regrow(length As UInteger)
-            _check_undo()
-            _way_visibility_handler()
-            MyBase._standard_regrow(length)
-        End Sub
-        Protected Function _jump_over(ByVal _real_index As Object) As Boolean
-            ' Both sides are always evaluated, so AllSwitchboards and Atoms must both accept the
-            ' index.
-            Return (AllSwitchboards(_real_index) IsNot Nothing) And (Atoms(_real_index) Is Nothing)
-        End Function
-        Public Overridable Function _find_real_index_from_node_index_internal(ByVal node As ElectricalOMCommon.Tree.TreeNode, ByVal parent As ElectricalOMCommon.Tree.TreeNode) As UInteger
+        Public Overridable Function _find_real_index_from_node_index_internal(ByVal node As ElectricalOMCommon.Tree.TreeNode, ByVal parent As ElectricalOMCommon.Tree.TreeNode) As UInteger Implements Primitives.GroupOM._find_real_index_from_node_index_internal
             Return MyBase._find_real_index_from_node_index(node, parent)
         End Function
-        Public Overridable Function _shift_phase_internal(_circuit As CircuitOM, ByRef _single_phase As Boolean, ByRef _phase As Phase) As Object
-            Return MyBase._shift_phase(_circuit, _single_phase, _phase)
-        End Function
-        ''' <summary>
-        ''' Maps a child's position to its way index, skipping ways held only by a switchboard.
-        ''' Example, single phase: a circuit at 0, a switchboard alone at 1, a circuit at 2; child 1
-        ''' maps to way 2.
-        ''' </summary>
-        Public Overrides Function _find_real_index_from_node_index(ByVal node As ElectricalOMCommon.Tree.TreeNode, ByVal parent As ElectricalOMCommon.Tree.TreeNode) As UInteger
-            Dim _counter As Integer
-            Dim v As UInteger
-            Dim idx As UInteger
-            Dim __shift_value As UInteger
-            v = parent.Nodes.IndexOf(node)
-            Select Case element._find_phase(Me.TreeNode)
-                Case Phase.Three
-                    __shift_value = 3
-                Case Else
-                    __shift_value = 1
-            End Select
-
-            With Me
-                While _counter <= v
-                    If ._jump_over(idx) Then
-                        While ._jump_over(idx)
-                            idx += __shift_value
-                        End While
-                    Else
-                        If _counter = v Then
-
-                            Exit While
-                        Else
-                            idx += __shift_value
-                            _counter += 1
-                        End If
-                    End If
-                End While
-            End With
-            Return idx
-        End Function
-        Public Sub _increase_ways_value_normally(_switchboard As SwitchBoardOM, _side As VDFTypes.FeederSide)
-            MyBase._increase_ways_value(_switchboard, _side)
-        End Sub
-        Public Overrides Sub _increase_ways_value(_switchboard As SwitchBoardOM, _side As VDFTypes.FeederSide)
-            Dim _temp1 As Integer
-            Dim _db As db
-            _db = TreeNode
-            ' Modules becomes the used module count plus _db.type; the switchboard and side are
-            ' not used here. _increase_ways_value_normally keeps the base rule.
-            _temp1 = Atoms.ActualModules.Length + _db.type
-            Modules = _temp1
-            _recreate_db_labels()
-        End Sub
-        Public Overrides Sub _create_position_for_switchboard(ByRef _index As Integer, _switchboard As SwitchBoardOM)
+        Public Overrides Sub _create_position_for_switchboard(ByRef _index As Integer, _switchboard As SwitchBoardOM) Implements Primitives.GroupOM._create_position_for_switchboard
             Dim _available As Boolean
             Dim _current_phase As Phase
             Dim _shift As Integer
@@ -390,14 +240,6 @@ Namespace Layouts
                 _increase_ways_value(_switchboard, VDFTypes.FeederSide.One)
             End If
         End Sub
-        Public Overridable Function _empty_ways_visible_normally() As Boolean
-            Return MyBase._empty_ways_visible
-        End Function
-        Public Overrides Function _empty_ways_visible() As Boolean
-            ' Gaps are always packed, so empty ways are never shown; _empty_ways_visible_normally
-            ' still gives the base answer.
-            Return False
-        End Function
         Protected Overrides Function _shift_phase(_circuit As CircuitOM, ByRef _single_phase As Boolean, ByRef _phase As Phase) As Object
             ' Only single-phase boards use the base phase shift. Otherwise every circuit takes all
             ' phases, and the function returns Nothing.

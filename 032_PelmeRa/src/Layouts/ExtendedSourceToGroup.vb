@@ -10,78 +10,6 @@ Namespace Layouts
     Partial Public Class ExtendedSourceToGroup(Of SourceType As {New, Class, FeederOM}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits SourceToGroup(Of SourceType, ContainerType)
         Implements ExtendableOM
-        ''' <summary>
-        ''' Acting extension boards are updated before the box is computed, so their geometry is
-        ''' current.
-        ''' </summary>
-        Public Overrides Sub _pre_update_box()
-            For Each _position As PositionInformation In Me._position_information(False)
-                If TypeOf _position._circuit Is ExtensionBoardOM AndAlso DirectCast(_position._circuit, LayoutOM)._acting_extension Then
-                    Call _position._circuit.Update()
-                End If
-            Next
-        End Sub
-        ''' <summary>
-        ''' The base finds no lower-level feeder and returns Nothing.
-        ''' </summary>
-        Public Overridable Function _determine_level_and_local_index(_global_index As UInt32, ByRef _level_index As Integer, ByRef _local_index As Integer) As LowerLeveledFeeder
-            Return Nothing
-        End Function
-        ''' <summary>
-        ''' Dispatches on the runtime orientation type: Left and Right pair with Vertical, Bottom
-        ''' and Top with Horizontal. Any other orientation lays out nothing, and FeederSide.One is
-        ''' always used.
-        ''' </summary>
-        Protected Overridable Sub _playout_final_circuit_extension_board(_atoms As IEnumerable(Of CircuitOM), _atom As CircuitOM, index As UInt32, _source As Object, pX As Double, pY As Double, _box As Geometry.Box)
-            Dim _orientation As Type = Me.Orientation2.GetType
-            If _orientation = GetType(Algo.Left) Then
-                Call Algo.LayoutEngine(Of Algo.Left, Algo.Vertical)._LayoutFinalCircuit(_atoms, _atom, index, DirectCast(_source, DeviceManager), pX, pY, _box, FeederSide.One)
-            ElseIf _orientation = GetType(Algo.Right) Then
-                Call Algo.LayoutEngine(Of Algo.Right, Algo.Vertical)._LayoutFinalCircuit(_atoms, _atom, index, DirectCast(_source, DeviceManager), pX, pY, _box, FeederSide.One)
-            ElseIf _orientation = GetType(Algo.Bottom) Then
-                Call Algo.LayoutEngine(Of Algo.Bottom, Algo.Horizontal)._LayoutFinalCircuit(_atoms, _atom, index, DirectCast(_source, DeviceManager), pX, pY, _box, FeederSide.One)
-            ElseIf _orientation = GetType(Algo.Top) Then
-                Call Algo.LayoutEngine(Of Algo.Top, Algo.Horizontal)._LayoutFinalCircuit(_atoms, _atom, index, DirectCast(_source, DeviceManager), pX, pY, _box, FeederSide.One)
-            End If
-        End Sub
-        Protected Overridable Sub _playout_final_circuits_extension_board(_atoms As IEnumerable(Of CircuitOM), _source As Object, pX As Double, pY As Double, _box As Geometry.Box)
-            Dim _orientation As Type = Me.Orientation2.GetType
-            If _orientation = GetType(Algo.Left) Then
-                Call Algo.LayoutEngine(Of Algo.Left, Algo.Vertical)._LayoutFinalCircuits(_atoms, _source, pX, pY, _box, FeederSide.One)
-            ElseIf _orientation = GetType(Algo.Right) Then
-                Call Algo.LayoutEngine(Of Algo.Right, Algo.Vertical)._LayoutFinalCircuits(_atoms, _source, pX, pY, _box, FeederSide.One)
-            ElseIf _orientation = GetType(Algo.Bottom) Then
-                Call Algo.LayoutEngine(Of Algo.Bottom, Algo.Horizontal)._LayoutFinalCircuits(_atoms, _source, pX, pY, _box, FeederSide.One)
-            ElseIf _orientation = GetType(Algo.Top) Then
-                Call Algo.LayoutEngine(Of Algo.Top, Algo.Horizontal)._LayoutFinalCircuits(_atoms, _source, pX, pY, _box, FeederSide.One)
-            End If
-        End Sub
-        Protected Overridable Sub _playout_distribution_circuits_auto_mode_extension_board(_all_dbs As IEnumerable(Of CircuitOM), _source As Object, groupbox As Geometry.Box, pX As Double, pY As Double)
-            Dim _orientation As Type = Me.Orientation2.GetType
-            If _orientation = GetType(Algo.Left) Then
-                Call Algo.LayoutEngine(Of Algo.Left, Algo.Vertical)._LayoutDistributionCircuits(_all_dbs, _source, groupbox, pX, pY, FeederSide.One)
-            ElseIf _orientation = GetType(Algo.Right) Then
-                Call Algo.LayoutEngine(Of Algo.Right, Algo.Vertical)._LayoutDistributionCircuits(_all_dbs, _source, groupbox, pX, pY, FeederSide.One)
-            ElseIf _orientation = GetType(Algo.Bottom) Then
-                Call Algo.LayoutEngine(Of Algo.Bottom, Algo.Horizontal)._LayoutDistributionCircuits(_all_dbs, _source, groupbox, pX, pY, FeederSide.One)
-            ElseIf _orientation = GetType(Algo.Top) Then
-                Call Algo.LayoutEngine(Of Algo.Top, Algo.Horizontal)._LayoutDistributionCircuits(_all_dbs, _source, groupbox, pX, pY, FeederSide.One)
-            End If
-        End Sub
-        Public Overrides Sub GetObjectData(info As SerializationInfo, context As StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Sub New(info As SerializationInfo, context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
-        Sub New(source_kind As String)
-            MyBase.New(source_kind)
-        End Sub
-        Sub New(source_kind As String, _T1 As Algo.Relative)
-            MyBase.New(source_kind, _T1)
-        End Sub
-        Protected Sub _default_copy_constructor(cp As ExtendedSourceToGroup(Of SourceType, ContainerType))
-        End Sub
         Sub New(cp As ExtendedSourceToGroup(Of SourceType, ContainerType))
             MyBase.New(cp)
             Call _default_copy_constructor(cp)
@@ -95,88 +23,17 @@ Namespace Layouts
             ' Copies made this way start with no cable materials.
             Internal._remove_all_cables_materials()
         End Sub
-        Overrides Sub _finish_undo_redo()
-            MyBase._finish_undo_redo()
-        End Sub
-
-        Overrides Function clone() As ExposedOM
-            Return New ExtendedSourceToGroup(Of SourceType, ContainerType)(Me)
-        End Function
-
-
-        ''' <summary>
-        ''' Goes through the Normal initialization path, which also drops cable materials.
-        ''' </summary>
-        Overrides Function clone_no_children() As ExposedLayoutOM
-            Return New ExtendedSourceToGroup(Of SourceType, ContainerType)(Me, PelmeRa.Elements.InitializationMethod.Normal)
-        End Function
-        ''' <summary>
-        ''' Always returns the source's Internal, whatever the index.
-        ''' </summary>
-        Protected Overridable Function _obtain_graphic_from_index(_index As Integer) As MixedFeeder
-            Return _source.Internal
-        End Function
-        ''' <summary>
-        ''' Rebuilds the source's extension slots. Slot i holds the Internal of atom i only while
-        ''' that atom is an acting extension that is not hidden for presentation mode. Any other
-        ''' slot is cleared, so a hidden extension drops out of the drawing.
-        ''' </summary>
-        Protected Overridable Sub _fill_extensions_internal()
-            For i As Integer = 0 To Me.Atoms.Length - 1
-                Dim _atom As LayoutOM = TryCast(Me._circuit_extended(i, False), LayoutOM)
-                If _atom IsNot Nothing AndAlso _atom._acting_extension AndAlso Not _atom._hidden_for_presentation_mode Then
-                    _source.Internal.Extension(i) = _atom.Internal
-                Else
-                    _source.Internal._remove_extension_at(i)
-                End If
-            Next
-        End Sub
-        Overridable Sub _fill_extensions_container() Implements ExtendableOM._fill_extensions_container
-            Call _fill_extensions_internal()
-        End Sub
-        ''' <summary>
-        ''' The side is ignored. Every slot is refilled.
-        ''' </summary>
-        Overridable Sub _fill_extensions_container(_side As FeederSide) Implements ExtendableOM._fill_extensions_container
-
-            Call _fill_extensions_internal()
-        End Sub
         ''' <summary>
         ''' The extension is re-placed before the update and layout run, so they work from its new
         ''' slot. Listeners are told last.
         ''' </summary>
-        Overridable Sub _replace_extension(extension As CircuitOM)
+        Overridable Sub _replace_extension(extension As CircuitOM) Implements Primitives.ExtendableOM._replace_extension
             Dim idx As UInt32 = Me._index_of(extension)
             Me.Internal._place_extension(Me._internal_index(idx))
             Me.Update()
             Me._RunLayout(True)
             Me.RaiseNeedLayout()
         End Sub
-        Protected Overridable Function _prepare_transformer(extension_kind As String, index As UInt32, _node As Tree.TreeNode) As CircuitOM
-            Dim _result As CircuitOM
-            ' Any phase other than threePh gets the single-phase variant.
-            If ElectricalOMCommon.element._find_phase(_node) = ElectricalOMCommon.Elements.Phase.threePh Then
-                _result = New _3PhTransformerB(extension_kind)
-            Else
-                _result = New _1PhTransformerB(extension_kind)
-            End If
-            ' The circuit is joined to its node before the bypass hook runs, so the hook sees a
-            ' circuit already bound to the node.
-            Call BasicLayout(Of SourceType)._join_node_with_circuit(_result, _node)
-            Call Me._treat_layout_bypass(_result)
-            Return _result
-        End Function
-        Protected Overridable Function _prepare_junction_box(extension_kind As String, index As UInt32, _node As Tree.TreeNode) As CircuitOM
-            Dim _result As CircuitOM
-            If ElectricalOMCommon.element._find_phase(_node) = ElectricalOMCommon.Elements.Phase.threePh Then
-                _result = New _3PhTransformerB(extension_kind)
-            Else
-                _result = New _1PhTransformerB(extension_kind)
-            End If
-            Call BasicLayout(Of SourceType)._join_node_with_circuit(_result, _node)
-            Call Me._treat_layout_bypass(_result)
-            Return _result
-        End Function
         Protected Overridable Function _prepare_floading_load(extension_kind As String, index As UInt32, _node As Tree.TreeNode) As CircuitOM
             Dim _result As CircuitOM
             If ElectricalOMCommon.element._find_phase(_node) = ElectricalOMCommon.Elements.Phase.threePh Then
@@ -188,55 +45,6 @@ Namespace Layouts
             Call Me._treat_layout_bypass(_result)
             Return _result
         End Function
-        Protected Overridable Function _prepare_motor_starter(extension_kind As String, index As UInt32, _node As Tree.TreeNode) As CircuitOM
-            Dim _result As CircuitOM
-            If ElectricalOMCommon.element._find_phase(_node) = ElectricalOMCommon.Elements.Phase.threePh Then
-                _result = New _3PhMotorStarter(extension_kind)
-            Else
-                _result = New _1PhMotorStarter(extension_kind)
-            End If
-            Call BasicLayout(Of SourceType)._join_node_with_circuit(_result, _node)
-            Call Me._treat_layout_bypass(_result)
-            Return _result
-        End Function
-        Protected Overridable Function _prepare_extension(extension_kind As String, index As UInt32, _node As Tree.TreeNode) As CircuitOM
-            Dim _result As CircuitOM
-            If ElectricalOMCommon.element._find_phase(_node) = ElectricalOMCommon.Elements.Phase.threePh Then
-                _result = New _3PhExtensionBoard(extension_kind)
-            Else
-                _result = New _1PhExtensionBoard(extension_kind)
-            End If
-            Call BasicLayout(Of SourceType)._join_node_with_circuit(_result, _node)
-            Call Me._treat_layout_bypass(_result)
-            Return _result
-        End Function
-        ''' <summary>
-        ''' The base returns False, so installers go through ExtendBySwitchboard. An override
-        ''' returning True makes the switchboard install its power supply at slot 0 directly
-        ''' instead.
-        ''' </summary>
-        Protected Overridable Function _treat_connection_before_installation(_connection As ExtensionBoardOM) As Boolean
-            Return False
-        End Function
-        ''' <summary>
-        ''' Empty hook. The _prepare_* methods call it, and InstallFloadingLoad and
-        ''' InstallMotorStarter call it a second time on the same circuit, so an override must allow
-        ''' being called repeatedly.
-        ''' </summary>
-        Protected Overridable Sub _treat_layout_bypass(_extension As ExtensionBoardOM)
-        End Sub
-        Overridable Function InstallTransformer(extension_kind As String, index As UInt32, _node As Tree.TreeNode) As Object
-            Dim tmp As SwitchBoardOM = Me._prepare_transformer(extension_kind, index, _node)
-            ' The switchboard is extended through this source only when the hook declines the
-            ' connection. Otherwise it only installs its power supply at the index.
-            If Not Me._treat_connection_before_installation(tmp) Then Me.ExtendBySwitchboard(tmp, index) Else tmp.InstallPowerSupplyAt(Me, 0, Me._obtain_root_container, index)
-            Return tmp
-        End Function
-        Overridable Function InstallJunctionBox(extension_kind As String, index As UInt32, _node As Tree.TreeNode) As Object
-            Dim tmp As SwitchBoardOM = Me._prepare_junction_box(extension_kind, index, _node)
-            If Not Me._treat_connection_before_installation(tmp) Then Me.ExtendBySwitchboard(tmp, index) Else tmp.InstallPowerSupplyAt(Me, 0, Me._obtain_root_container, index)
-            Return tmp
-        End Function
         ''' <summary>
         ''' Floating loads and motor starters are added through _AddNoLayout, which attaches their
         ''' slot when _condition_for_extension holds.
@@ -247,42 +55,6 @@ Namespace Layouts
             Call Me._AddNoLayout(tmp, index)
             Return tmp
         End Function
-        Overridable Function InstallMotorStarter(extension_kind As String, index As UInt32, _node As Tree.TreeNode) As Object
-            Dim tmp As CircuitOM = Me._prepare_motor_starter(extension_kind, index, _node)
-            Call Me._treat_layout_bypass(tmp)
-            Call Me._AddNoLayout(tmp, index)
-            Return tmp
-        End Function
-        Overridable Function Extend(extension_kind As String, index As UInt32, _node As Tree.TreeNode) As Object
-            Dim tmp As CircuitOM = Me._prepare_extension(extension_kind, index, _node)
-            Call Me._AddNoLayout(tmp, index)
-            Return tmp
-        End Function
-        Overridable Sub Extend(_extension As LayoutOM, index As Integer)
-            Call Me._AddNoLayout(_extension, index)
-        End Sub
-        ''' <summary>
-        ''' The tokens returned by DisableLayout and DisableRegrow must go back to the matching
-        ''' Enable calls. _extend_internal takes them over and re-enables both.
-        ''' </summary>
-        Overridable Sub Extend(_extension As LayoutOM)
-            Dim old_layout As Guid = Me.DisableLayout
-            Dim old_regrow As Guid = Me.DisableRegrow
-            Call Me._AddNoLayout(_extension)
-            Call Me._extend_internal(_extension, Me.Atoms.IndexOf(_extension), old_layout, old_regrow)
-        End Sub
-        Overridable Sub ExtendBySwitchboard(_extension As SwitchBoardOM)
-            Dim old_layout As Guid = Me.DisableLayout
-            Dim old_regrow As Guid = Me.DisableRegrow
-            Call _extension.InstallPowerSupply(Me, Me._obtain_root_container, Nothing, Nothing)
-            Call Me._extend_internal(_extension, Me.Atoms.IndexOf(_extension), old_layout, old_regrow)
-        End Sub
-        Overridable Sub ExtendBySwitchboard(_extension As SwitchBoardOM, index As Integer)
-            Dim old_layout As Guid = Me.DisableLayout
-            Dim old_regrow As Guid = Me.DisableRegrow
-            Call _extension.InstallPowerSupplyAt(Me, 0, Me._obtain_root_container, index)
-            Call Me._extend_internal(_extension, index, old_layout, old_regrow)
-        End Sub
         ''' <summary>
         ''' Attaches the extension's drawing at its internal slot, then restores layout and regrow
         ''' with the caller's tokens. That has to come before Regrow, or the regrow would still be
@@ -328,7 +100,7 @@ Namespace Layouts
                     Me.Regrow()
                     ' Inverter distribution boards have their connections reset as three-phase
                     ' whatever their own phase is.
-                    If where.TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db_type AndAlso CType(where.TreeNode, ElectricalOMCommon.DistributionBoard).IsInverter Then
+                    If where.TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db_type AndAlso CType(where.TreeNode, ElectricalOMCommon.db).IsInverter Then
                         Call Me._reset_connections_from_phase(Me._internal_index(index), ElectricalOMCommon.Elements.Phase.threePh, Me._side(index))
                     Else
                         Call Me._reset_connections_from_phase(Me._internal_index(index), where.Phase, Me._side(index))
@@ -369,20 +141,6 @@ Namespace Layouts
             End If
         End Sub
         ''' <summary>
-        ''' True for every extension except a switchboard whose supply is being changed. That
-        ''' switchboard is then handled as a plain circuit and gets no extension slot.
-        ''' </summary>
-        Function _condition_for_extension(who As CircuitOM)
-            If Helper._is_extension(who) Then
-                Dim tmp = TryCast(who, SwitchBoardOM)
-                If tmp IsNot Nothing Then
-                    Return Not tmp.ChangingSupply
-                End If
-                Return True
-            End If
-            Return False
-        End Function
-        ''' <summary>
         ''' Extensions are routed through Extend so that their drawing slot is attached. Everything
         ''' else goes to the base.
         ''' </summary>
@@ -416,41 +174,11 @@ Namespace Layouts
                 Return Me._total_number_of_modules_internal(Me.Atoms, Me.ManagedSwitchboards)
             End Get
         End Property
-        ''' <summary>
-        ''' Flattens the slots into the list of final circuits that get laid out. Each slot uses its
-        ''' atom, or the switchboard at the same index when the atom is Nothing. Extensions
-        ''' contribute their own flattened circuits, and groups are left out. For example, slots
-        ''' holding final circuit A, an extension board with B and C, and group G give A, B, C.
-        ''' </summary>
-        Protected Function _obtain_atoms_extended_internal(_atoms As BasicContainer(Of CircuitOM), _switchboards As BasicContainer(Of CircuitOM)) As IEnumerable(Of CircuitOM)
-            Dim _result As New List(Of CircuitOM)
-            For i As Integer = 0 To _atoms.Length - 1
-                Dim _circuit As CircuitOM = _atoms(i)
-                If _circuit Is Nothing Then _circuit = _switchboards(i)
-                If Helper._is_extension(_circuit) Then
-
-                    ' The DirectCast requires every extension to implement ExtendableOM; any other
-                    ' type throws InvalidCastException.
-                    _result.AddRange(DirectCast(_circuit, ExtendableOM)._obtain_atoms_extended)
-                ElseIf _circuit IsNot Nothing AndAlso Not TypeOf _circuit Is GroupOM Then
-                    _result.Add(_circuit)
-                End If
-            Next
-            Return _result
-        End Function
-        Protected Overridable Function _obtain_atoms_extended() As IEnumerable(Of CircuitOM)
+        Protected Overridable Function _obtain_atoms_extended() As IEnumerable(Of CircuitOM) Implements ExtendableOM._obtain_atoms_extended, Primitives.ExtendableOM._obtain_atoms_extended
             Return Me._obtain_atoms_extended_internal(Me.Atoms, Me.ManagedSwitchboards)
         End Function
         Private Function _obtain_atoms_extended_internal_implements() As IEnumerable(Of CircuitOM) Implements ExtendableOM._obtain_atoms_extended
             Return Me._obtain_atoms_extended()
-        End Function
-        ''' <summary>
-        ''' Returns a new box that contains Internal's big box for the side.
-        ''' </summary>
-        Protected Overridable Function _big_box(_side As FeederSide) As Geometry.Box
-            Dim _result As New Geometry.Box
-            Call _result.AddBox(Me.Internal._BigBox(_side))
-            Return _result
         End Function
         ''' <summary>
         ''' Internal's big box is grown to cover the final circuits' area.
@@ -469,26 +197,18 @@ Namespace Layouts
             Call Me._playout_final_circuit_extension_board(_atoms, _circuit, _index, Me.Internal, Me.fpX, Me.fpY, Me.Internal._BigBox)
         End Sub
         ''' <summary>
-        ''' The circuit is placed relative to the extension board's Internal, but within this
-        ''' source's big box.
-        ''' </summary>
-        Protected Overridable Sub _do_the_layout_final_circuit_from_extension_board(_circuit As CircuitOM, _index As Integer, _extension_board As LayoutOM, _extension_index As UInt32)
-            Dim _atoms As IEnumerable(Of CircuitOM) = Me._obtain_atoms_extended
-            Call Me._playout_final_circuit_extension_board(_atoms, _circuit, _index, _extension_board.Internal, Me.fpX, Me.fpY, Me.Internal._BigBox)
-        End Sub
-        ''' <summary>
         ''' In compacted mode only circuits with forced display are laid out. After placement,
         ''' conductors for all slots are redrawn and the distribution boards are adjusted, because
         ''' moving one circuit can shift its neighbours' connections.
         ''' </summary>
-        Public Overrides Sub LayoutFinalCircuit(circuit As CircuitOM, Optional _handle_adjustment As Boolean = True)
+        Public Overrides Sub LayoutFinalCircuit(circuit As CircuitOM, Optional _handle_adjustment As Boolean = True) Implements Primitives.ExtendableOM.LayoutFinalCircuit
             If Me.CompactedMode AndAlso Not circuit._forced_display Then Exit Sub
             Dim index As Integer = Me.Atoms.IndexOf(circuit)
             Call Me._do_the_layout_final_circuit(circuit, index)
             Call Me._draw_conductors_final_circuits(Me.Atoms, Me.ManagedSwitchboards, AddressOf Me._pdraw_conductor, False)
             Call Me._handle_adjustment_dbs(True)
         End Sub
-        Public Overrides Sub LayoutFinalCircuit(circuit As CircuitOM, index As UInt32, Optional _handle_adjustment As Boolean = True)
+        Public Overrides Sub LayoutFinalCircuit(circuit As CircuitOM, index As UInt32, Optional _handle_adjustment As Boolean = True) Implements Primitives.ExtendableOM.LayoutFinalCircuit
             If Me.CompactedMode AndAlso Not circuit._forced_display Then Exit Sub
             Call Me._do_the_layout_final_circuit(circuit, index)
             Call Me._draw_conductors_final_circuits(Me.Atoms, Me.ManagedSwitchboards, AddressOf Me._pdraw_conductor, False)
@@ -517,26 +237,11 @@ Namespace Layouts
             End If
 
         End Sub
-        ''' <summary>
-        ''' Lays out every managed distribution circuit, not just the given one, and skips cleanup.
-        ''' </summary>
-        Public Overrides Sub LayoutDistributionCircuit(circuit As CircuitOM)
-            Call Me._layout_distribution_circuits(False)
-        End Sub
-        Public Overrides Sub LayoutDistributionCircuit(circuit As CircuitOM, index As UInt32)
-            Call Me._layout_distribution_circuits(False)
-        End Sub
-        Public Overridable Sub LayoutFinalCircuitFromExtensionBoard(circuit As CircuitOM, index As UInt32, _extension_board As LayoutOM, _extension_index As UInt32, Optional _handle_adjustment As Boolean = True)
+        Public Overridable Sub LayoutFinalCircuitFromExtensionBoard(circuit As CircuitOM, index As UInt32, _extension_board As LayoutOM, _extension_index As UInt32, Optional _handle_adjustment As Boolean = True) Implements Primitives.ExtendableOM.LayoutFinalCircuitFromExtensionBoard
             If Me._no_layout Then Exit Sub
             Call Me._do_the_layout_final_circuit_from_extension_board(circuit, index, _extension_board, _extension_index)
             Call Me._draw_conductors_final_circuits(Me.Atoms, Me.ManagedSwitchboards, AddressOf Me._pdraw_conductor, False)
             Call Me._handle_adjustment_dbs(True)
-        End Sub
-        ''' <summary>
-        ''' Unlike LayoutDistributionCircuit, this runs with cleanup.
-        ''' </summary>
-        Public Overridable Sub LayoutDistributionCircuitFromExtensionBoard(circuit As CircuitOM, index As UInt32, _extension_board As LayoutOM, _extension_index As UInt32)
-            Call Me._layout_distribution_circuits()
         End Sub
         Protected Sub _do_layout_internal(_managed_dbs As IEnumerable(Of CircuitOM),
                                           _pairs As List(Of Algo.Triplet),
@@ -553,135 +258,12 @@ Namespace Layouts
             Call Me._filter_managed_dbs(_managed_dbs, _pairs)
             Call _pdraw_conductors_groups(Me, _managed_dbs, _pairs, Me.PositionX, Me.PositionY, Me.switchboards_pX, Me.switchboards_pY)
         End Sub
-        ''' <summary>
-        ''' Each slot prefers the atom and falls back to the switchboard at the same index. Acting
-        ''' extensions lay out their own final circuits inside the source box and append them to the
-        ''' list, so the alignment that follows treats them together with the source's circuits.
-        ''' </summary>
-        Protected Sub _layout_extension_board_final_circuits(_atoms As BasicContainer(Of CircuitOM), _switchboards As BasicContainer(Of CircuitOM), _final_circuits As List(Of CircuitOM), _source_box As Geometry.Box)
-            Dim _extension As LayoutOM
-            For i As Integer = 0 To _atoms.Length - 1
-                _extension = TryCast(_atoms(i), LayoutOM)
-                If _extension Is Nothing Then
-                    _extension = TryCast(_switchboards(i), LayoutOM)
-                End If
-                If _extension IsNot Nothing AndAlso _extension._acting_extension Then
-                    ' An acting extension must be an ExtensionBoardOM, or the DirectCast throws.
-                    Call DirectCast(_extension, ExtensionBoardOM)._layout_final_circuits(_source_box, _final_circuits)
-                End If
-            Next
-        End Sub
-        Protected Sub _layout_extension_board_final_circuits(_final_circuits As List(Of CircuitOM), _source_box As Geometry.Box)
-            Dim _extension As LayoutOM
-            For i As Integer = 0 To Me.Atoms.Length - 1
-                _extension = TryCast(Me.Atoms(i), LayoutOM)
-                If _extension Is Nothing Then
-                    _extension = TryCast(Me.ManagedSwitchboards(i), LayoutOM)
-                End If
-                If _extension IsNot Nothing AndAlso _extension._acting_extension Then
-                    Call DirectCast(_extension, ExtensionBoardOM)._layout_final_circuits(_source_box, _final_circuits)
-                End If
-            Next
-        End Sub
         Protected Overridable Sub _layout_final_circuits_no_alignment_no_conductor(_final_circuits As List(Of CircuitOM))
             Call Me.Internal._replace_extensions
             Dim _box As Geometry.Box = Me.Internal._BigBoxQ
             _final_circuits.AddRange(Me.Atoms.Where(Function(_circuit) TypeOf _circuit Is GroupOM = False).ToList)
             Call Me._playout_final_circuits_extension_board(Me.Atoms, Me.Internal, Me.fpX, Me.fpY, _box)
             Call Me._layout_extension_board_final_circuits(Me.Atoms, Me.ManagedSwitchboards, _final_circuits, _box)
-        End Sub
-
-        ''' <summary>
-        ''' The list of non-group circuits is taken before layout and grows with the extension
-        ''' boards' circuits. Alignment and conductor drawing run last, on positions that are
-        ''' already final.
-        ''' </summary>
-        Protected Sub _layout_final_circuits(
-                                            _atoms As BasicContainer(Of CircuitOM),
-                                            _switchboards As BasicContainer(Of CircuitOM),
-                                            _side As FeederSide,
-                                            _playout_final_circuits As Action(Of BasicContainer(Of CircuitOM), Object, Double, Double, Geometry.Box),
-                                            _palign_final_circuits As _align_final_circuits_delegate,
-                                            _pdraw_conductor_final_circuit As Action(Of BasicContainer(Of CircuitOM), Object, CircuitOM)
-                                            )
-            Dim _final_circuits As List(Of CircuitOM) = _atoms.Where(Function(_circuit) TypeOf _circuit Is GroupOM = False).ToList
-            Dim _obj As Object = Me.Internal._BigBoxQ(_side)
-            Dim _final_circuits_box As Geometry.Box = Me._box_with_final_circuits
-            Call _playout_final_circuits(_atoms, Me.Internal, Me.fpX, Me.fpY, _obj)
-            Call Me._layout_extension_board_final_circuits(_atoms, _switchboards, _final_circuits, _obj)
-
-            Call _palign_final_circuits(_final_circuits, Me.Internal)
-            Call Me._draw_conductors_final_circuits(_atoms, _switchboards, _pdraw_conductor_final_circuit)
-        End Sub
-
-        Protected Sub _do_layout_step_one(_managed_dbs As IEnumerable(Of CircuitOM),
-                                          _pairs As List(Of Algo.Triplet),
-                                          _atoms As BasicContainer(Of CircuitOM),
-                                          _switchboards As BasicContainer(Of CircuitOM),
-                                          _playout_final_circuits As Action(Of BasicContainer(Of CircuitOM), Object, Double, Double, Geometry.Box),
-                                          _palign_final_circuits As _align_final_circuits_delegate,
-                                          _pdraw_conductor_final_circuit As Action(Of BasicContainer(Of CircuitOM), Object, CircuitOM),
-                                          _playout_distribution_circuits As _layout_distribution_circuits_auto_mode_extension_board_delegate,
-                                          _pdraw_conductors_groups As _draw_conductor_groups_auto_mode_new_delegate,
-                                          Optional _side As FeederSide = FeederSide.One)
-
-            Call Me.Internal._replace_extensions(_side)
-            Call _layout_final_circuits(_atoms,
-                                        _switchboards,
-                                        _side,
-                                        _playout_final_circuits,
-                                        _palign_final_circuits,
-                                        _pdraw_conductor_final_circuit)
-        End Sub
-        ''' <summary>
-        ''' Must run after step one: the box used here includes the final circuits that step one
-        ''' places.
-        ''' </summary>
-        Protected Sub _do_layout_step_two(_managed_dbs As IEnumerable(Of CircuitOM),
-                                          _pairs As List(Of Algo.Triplet),
-                                          _atoms As BasicContainer(Of CircuitOM),
-                                          _switchboards As BasicContainer(Of CircuitOM),
-                                          _playout_final_circuits As Action(Of BasicContainer(Of CircuitOM), Object, Double, Double, Geometry.Box),
-                                          _palign_final_circuits As _align_final_circuits_delegate,
-                                          _pdraw_conductor_final_circuit As Action(Of BasicContainer(Of CircuitOM), Object, CircuitOM),
-                                          _playout_distribution_circuits As _layout_distribution_circuits_auto_mode_extension_board_delegate,
-                                          _pdraw_conductors_groups As _draw_conductor_groups_auto_mode_new_delegate,
-                                          Optional _side As FeederSide = FeederSide.One)
-            Dim _box As Geometry.Box = Me._box_with_final_circuits
-            Call _playout_distribution_circuits(_managed_dbs, Me.Internal, _box, Me.PositionX, Me.PositionY)
-            Call Me._filter_managed_dbs(_managed_dbs, _pairs)
-            Call _pdraw_conductors_groups(Me, _managed_dbs, _pairs, Me.PositionX, Me.PositionY, Me.switchboards_pX, Me.switchboards_pY)
-        End Sub
-        ''' <summary>
-        ''' Final circuits are placed first because the distribution circuits are laid out in the
-        ''' box that contains them.
-        ''' </summary>
-        Protected Sub _do_layout_internal(_managed_dbs As IEnumerable(Of CircuitOM),
-                                          _pairs As List(Of Algo.Triplet),
-                                          _atoms As BasicContainer(Of CircuitOM),
-                                          _switchboards As BasicContainer(Of CircuitOM),
-                                          _playout_final_circuits As Action(Of BasicContainer(Of CircuitOM), Object, Double, Double, Geometry.Box),
-                                          _palign_final_circuits As _align_final_circuits_delegate,
-                                          _pdraw_conductor_final_circuit As Action(Of BasicContainer(Of CircuitOM), Object, CircuitOM),
-                                          _playout_distribution_circuits As _layout_distribution_circuits_auto_mode_extension_board_delegate,
-                                          _pdraw_conductors_groups As _draw_conductor_groups_auto_mode_new_delegate,
-                                          Optional _side As FeederSide = FeederSide.One)
-
-            ' Extensions are re-placed before anything reads the big box, so the box reflects
-            ' where they currently sit.
-            Call Me.Internal._replace_extensions(_side)
-            Call _layout_final_circuits(_atoms,
-                                        _switchboards,
-                                        _side,
-                                        _playout_final_circuits,
-                                        _palign_final_circuits,
-                                        _pdraw_conductor_final_circuit)
-
-            Dim _box As Geometry.Box = Me._box_with_final_circuits
-
-            Call _playout_distribution_circuits(_managed_dbs, Me.Internal, _box, Me.PositionX, Me.PositionY)
-            Call Me._filter_managed_dbs(_managed_dbs, _pairs)
-            Call _pdraw_conductors_groups(Me, _managed_dbs, _pairs, Me.PositionX, Me.PositionY, Me.switchboards_pX, Me.switchboards_pY)
         End Sub
 
         ''' <summary>
@@ -709,27 +291,6 @@ Namespace Layouts
             End If
         End Sub
         ''' <summary>
-        ''' Each slot uses the atom or, if that is Nothing, the switchboard at the same index.
-        ''' Acting extensions draw their own conductors. Groups are skipped unless _force_drawing is
-        ''' set.
-        ''' </summary>
-        Protected Overridable Sub _draw_conductors_final_circuits(_list As BasicContainer(Of CircuitOM), _second_list As BasicContainer(Of CircuitOM), _pdraw_conductor As Action(Of BasicContainer(Of CircuitOM), Object, CircuitOM), Optional _force_drawing As Boolean = False)
-            Dim tmp As LayoutOM
-            For i As Integer = 0 To _list.Length - 1
-                Dim _circuit As CircuitOM = _list(i)
-                If _circuit Is Nothing Then _circuit = _second_list(i)
-                If _circuit IsNot Nothing Then
-                    tmp = TryCast(_circuit, LayoutOM)
-                    If tmp IsNot Nothing AndAlso tmp._acting_extension Then
-                        Call DirectCast(tmp, ExtensionBoardOM)._draw_conductors_extension_board()
-                    ElseIf Not TypeOf _circuit Is GroupOM OrElse _force_drawing Then
-
-                        Call _pdraw_conductor(_list, Me.Internal, _circuit)
-                    End If
-                End If
-            Next
-        End Sub
-        ''' <summary>
         ''' When PositionX still equals LastLayoutPadding, only alignment and conductors are redone
         ''' over the flattened circuits. Any other padding needs a full layout.
         ''' </summary>
@@ -743,13 +304,6 @@ Namespace Layouts
                 Exit Sub
             End If
             Call Me._RunLayout(True)
-        End Sub
-        ''' <summary>
-        ''' Extensions draw their own conductors, so group conductor drawing skips them.
-        ''' </summary>
-        Overrides Sub DrawConductorGroups(who As CircuitOM)
-            If Helper._is_extension(who) Then Exit Sub
-            MyBase.DrawConductorGroups(who)
         End Sub
         ''' <summary>
         ''' Boards being replaced are drawn through the non-auto DrawConductorGroups, which still
@@ -767,7 +321,7 @@ Namespace Layouts
         ''' Layout, raise-need-layout, the layout handler and regrow are all held off while the
         ''' board is built, so the single _RunLayout at the end sees it complete.
         ''' </summary>
-        Protected Sub _add_extension_board_node(_db As ElectricalOMCommon.DistributionBoard)
+        Protected Sub _add_extension_board_node(_db As ElectricalOMCommon.db)
             Dim _root_container As ContainerType = Me._obtain_root_container
             Dim _new_extension_board As LayoutOM
             Dim _old_layout1 As Guid = Me.DisableLayout
@@ -840,7 +394,7 @@ Namespace Layouts
             Call Me.RaiseNeedLayout()
         End Sub
 
-        Protected Sub _add_motor_starter_node(_db As ElectricalOMCommon.DistributionBoard)
+        Protected Sub _add_motor_starter_node(_db As ElectricalOMCommon.db)
             Dim _root_container As ContainerType = Me._obtain_root_container
             Dim _new_motor_starter As LayoutOM
             Dim _old_layout1 As Guid = Me.DisableLayout
@@ -872,7 +426,7 @@ Namespace Layouts
         ''' Regrow is not held off here, unlike for extension boards. The kind depends on whether
         ''' the board is a DC transformer and, if so, a DC-to-DC rectifier.
         ''' </summary>
-        Protected Sub _add_transformer_node(_db As ElectricalOMCommon.DistributionBoard)
+        Protected Sub _add_transformer_node(_db As ElectricalOMCommon.db)
             Dim _root_container As ContainerType = Me._obtain_root_container
             Dim _old_layout1 As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
@@ -905,7 +459,7 @@ Namespace Layouts
         ''' StreetLight takes precedence over UnknownNet. With neither set, a plain junction box is
         ''' installed.
         ''' </summary>
-        Protected Sub _add_junctionbox_node(_db As ElectricalOMCommon.DistributionBoard)
+        Protected Sub _add_junctionbox_node(_db As ElectricalOMCommon.db)
             Dim _root_container As ContainerType = Me._obtain_root_container
             Dim _old_layout1 As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
@@ -936,7 +490,7 @@ Namespace Layouts
         ''' <summary>
         ''' UPS units are installed through the junction-box path with the kind "UPS".
         ''' </summary>
-        Protected Sub _add_UPS_node(_db As ElectricalOMCommon.DistributionBoard)
+        Protected Sub _add_UPS_node(_db As ElectricalOMCommon.db)
             Dim _root_container As ContainerType = Me._obtain_root_container
             Dim _old_layout1 As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
@@ -956,21 +510,6 @@ Namespace Layouts
             Me.EnableLayoutHandlerAfter(_old_layout3)
             Call Me.RaiseNeedLayout()
         End Sub
-        ''' <summary>
-        ''' Uses And, so both operands are always evaluated. kind is compared as a string.
-        ''' </summary>
-        Shared Function _is_junction_box(_ptr As ElectricalOMCommon.DistributionBoard)
-            Return _ptr.isSwitchboard And _ptr.kind = "100"
-        End Function
-        Shared Function _is_transformer(_ptr As ElectricalOMCommon.DistributionBoard)
-            Return _ptr.isSwitchboard And _ptr.kind = "102"
-        End Function
-        Shared Function _is_motor_starter(_ptr As ElectricalOMCommon.DistributionBoard)
-            Return _ptr.isSwitchboard And _ptr.kind = "103"
-        End Function
-        Shared Function _is_ups(_ptr As ElectricalOMCommon.DistributionBoard)
-            Return _ptr.isSwitchboard And _ptr.kind = "104"
-        End Function
         ''' <summary>
         ''' A node that already has a circuit in ExtendedTag is re-attached: an acting-extension
         ''' distribution board whose tag is a switchboard goes through ExtendBySwitchboard at its
@@ -1012,7 +551,7 @@ Namespace Layouts
                     ' Split boards set the skip flag only when this source's node is not a
                     ' switchboard and its kind is above zero. Otherwise the flag keeps the
                     ' caller's value.
-                    If Not DirectCast(Me.TreeNode, ElectricalOMCommon.DistributionBoard).isSwitchboard AndAlso DirectCast(Me.TreeNode, ElectricalOMCommon.DistributionBoard).kind > 0 Then
+                    If Not DirectCast(Me.TreeNode, ElectricalOMCommon.db).isSwitchboard AndAlso DirectCast(Me.TreeNode, ElectricalOMCommon.db).kind > 0 Then
                         Functions.SkipExtensionForImportSpeed = True
                     End If
                     Call Me._add_extension_board_node(node)
@@ -1096,30 +635,6 @@ Namespace Layouts
             End If
         End Sub
         ''' <summary>
-        ''' Once the ways have moved, the extension at idx is re-placed to follow them.
-        ''' </summary>
-        Public Overrides Sub _ways_repositioned_handler(who As LinearArrangement, feeder As DeviceManager, idx As Integer, side As FeederSide)
-            Call MyBase._ways_repositioned_handler(who, feeder, idx, side)
-            Call Me.Internal._place_extension(idx)
-        End Sub
-        ''' <summary>
-        ''' Forwards to the side-aware overload, always on FeederSide.One.
-        ''' </summary>
-        Overrides Sub _install_protective_device_cpd(node As ElectricalOMCommon.element, index As UInteger, Optional lindex As Object = Nothing, Optional _label_properties As LabelProperties = Nothing)
-            Call Me._install_protective_device_cpd(node, index, FeederSide.One, 0, lindex, _label_properties)
-        End Sub
-        Overrides Sub _install_protective_device_rcd(node As ElectricalOMCommon.element, index As UInteger, Optional lindex As Object = Nothing, Optional _label_properties As LabelProperties = Nothing)
-            Call Me._install_protective_device_rcd(node, index, FeederSide.One, 0, lindex, _label_properties)
-
-        End Sub
-
-        Protected Overrides Sub _remove_protective_device_cpd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As LabelProperties)
-            Call Me._remove_protective_device_cpd(index, FeederSide.One, 0, lindex, _label_properties)
-        End Sub
-        Protected Overrides Sub _remove_protective_device_rcd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As LabelProperties)
-            Call Me._remove_protective_device_rcd(index, FeederSide.One, 0, lindex, _label_properties)
-        End Sub
-        ''' <summary>
         ''' Manual mode uses only the big box. Otherwise the final circuits' area is added.
         ''' </summary>
         Overrides Function _layout_box(_side As FeederSide, _manual_mode As Boolean) As Geometry.Box
@@ -1133,7 +648,7 @@ Namespace Layouts
         ''' Does nothing once disposal has begun. The undo check runs before any change. Only an
         ''' extension that is found and is acting has its slot removed and the ways regrown.
         ''' </summary>
-        Sub _remove_extension(_extension As LayoutOM)
+        Sub _remove_extension(_extension As LayoutOM) Implements Primitives.ExtendableOM._remove_extension
             If Me._begun_dispose Then Exit Sub
             Me._check_undo()
             Dim idx As Integer = Me._index_of(_extension)

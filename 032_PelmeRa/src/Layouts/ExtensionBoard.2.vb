@@ -1,7 +1,7 @@
 Imports PelmeRa.Elements
 Imports PelmeRa.Primitives
 Imports PelmeRa.VDFTypes
-Imports Algo
+Imports PelmeRa.Layouts.Algo
 Imports PelmeRa.Groups
 Imports System.Runtime.Serialization
 Imports ElectricalOMCommon
@@ -14,8 +14,7 @@ Namespace Layouts
     ''' Extension board drawn with an ExtensionBoard feeder. ContainerType sets the phase layout:
     ''' Container in the single-phase subclass and WaysContainerST3 in the three-phase one.
     ''' </summary>
-    <Serializable()> _
-                Public Class ExtensionBoard(Of ContainerType As {BasicContainer(Of CircuitOM), New})
+                Partial Public Class ExtensionBoard(Of ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of BasicFeeder(Of PelmeRa.VDFTypes.ExtensionBoard, PolyLine), ContainerType)
         Implements StandardExtensionBoardOM
 
@@ -26,20 +25,6 @@ Namespace Layouts
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
         End Sub
-        ''' <summary>
-        ''' Constructors are not inherited, so every serializable subclass declares this one for the
-        ''' formatter to call when deserializing.
-        ''' </summary>
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
-        Public Sub New(ByVal cp As ExtensionBoard(Of ContainerType))
-            MyBase.New(cp)
-
-            ' True And Not X evaluates to Not SkipExtensionForImportSpeed. A full copy acts as an
-            ' extension unless the import-speed skip is on, and cp's own flag is not read here.
-            __acting_extension = True And Not ElectricalOMCommon.Functions.SkipExtensionForImportSpeed
-        End Sub
         Public Sub New(ByVal cp As ExtensionBoard(Of ContainerType), ByVal _initialization_method As PelmeRa.Elements.InitializationMethod)
             MyBase.New(cp, _initialization_method)
 
@@ -49,17 +34,6 @@ Namespace Layouts
                 Me.__acting_extension = cp._acting_extension And Not ElectricalOMCommon.Functions.SkipExtensionForImportSpeed
             End If
         End Sub
-
-        Public Sub New(ByVal source_kind As String)
-            MyBase.New(source_kind)
-
-            __acting_extension = True And Not ElectricalOMCommon.Functions.SkipExtensionForImportSpeed
-        End Sub
-        Public Sub New(ByVal source_kind As String, ByVal _T1 As Algo.Relative)
-            MyBase.New(source_kind, _T1)
-
-            __acting_extension = True And Not ElectricalOMCommon.Functions.SkipExtensionForImportSpeed
-        End Sub
         Public Overrides Function clone() As PelmeRa.Primitives.ExposedOM
             Return New ExtensionBoard(Of ContainerType)(Me)
         End Function
@@ -67,19 +41,10 @@ Namespace Layouts
             Return New ExtensionBoard(Of ContainerType)(Me, InitializationMethod.Normal)
         End Function
         ''' <summary>
-        ''' Empty override, so shifting down has no effect on an extension board.
-        ''' </summary>
-        Public Overrides Sub _shift_down()
-
-        End Sub
-        Public Overrides Function _empty_ways_visible() As Boolean
-            Return _empty_ways_visible_normally()
-        End Function
-        ''' <summary>
         ''' A MyBase call is not virtual, so this reaches the base handler even where a subclass
         ''' overrides _way_visibility_handler with an empty body.
         ''' </summary>
-        Public Overridable Sub _force_way_visibility_handler()
+        Public Overridable Sub _force_way_visibility_handler() Implements Primitives.StandardExtensionBoardOM._force_way_visibility_handler
             MyBase._way_visibility_handler()
         End Sub
         ''' <summary>
@@ -123,14 +88,10 @@ Namespace Layouts
     ''' clone_no_children therefore return ExtensionBoard(Of Container(Of CircuitOM)), not
     ''' _1PhExtensionBoard.
     ''' </summary>
-    <Serializable()> _
-    Public Class _1PhExtensionBoard
+    Partial Public Class _1PhExtensionBoard
         Inherits ExtensionBoard(Of Container(Of CircuitOM))
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
         End Sub
 
         Public Sub New(ByVal source_kind As String)
@@ -148,14 +109,11 @@ Namespace Layouts
     ''' As with the single-phase board, clones come back as ExtensionBoard(Of WaysContainerST3(Of
     ''' CircuitOM)), not as this class.
     ''' </summary>
-    <Serializable()>
-    Public Class _3PhExtensionBoard
+    
+    Partial Public Class _3PhExtensionBoard
         Inherits ExtensionBoard(Of WaysContainerST3(Of CircuitOM))
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
         End Sub
 
         Public Sub New(ByVal source_kind As String)
@@ -171,14 +129,11 @@ Namespace Layouts
 
     End Class
 
-    <Serializable()>
-    Public Class _1PhFloadingLoad
+    
+    Partial Public Class _1PhFloadingLoad
         Inherits FloadingLoad(Of Container(Of CircuitOM))
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
         End Sub
 
         Public Sub New(ByVal source_kind As String)
@@ -191,14 +146,11 @@ Namespace Layouts
             MyBase.New(cp, _initialization_method)
         End Sub
     End Class
-    <Serializable()>
-    Public Class _3PhFloadingLoad
+    
+    Partial Public Class _3PhFloadingLoad
         Inherits FloadingLoad(Of WaysContainerST3(Of CircuitOM))
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
         End Sub
 
         Public Sub New(ByVal source_kind As String)
@@ -216,18 +168,8 @@ Namespace Layouts
     ''' implement FloatingLoadOM. Its single-phase subclass uses Container, while _1PhFloatingLoad
     ''' uses ContainerST1.
     ''' </summary>
-    <Serializable()> _
-    Public Class FloadingLoad(Of ContainerType As {BasicContainer(Of CircuitOM), New})
+    Partial Public Class FloadingLoad(Of ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of BasicFeeder(Of PelmeRa.VDFTypes.FloatingLoad, PolyLine), ContainerType)
-        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
-        Public Sub New(ByVal cp As FloadingLoad(Of ContainerType))
-            MyBase.New(cp)
-        End Sub
         Public Sub New(ByVal cp As FloadingLoad(Of ContainerType), ByVal _initialization_method As PelmeRa.Elements.InitializationMethod)
             MyBase.New(cp, _initialization_method)
         End Sub
@@ -248,15 +190,9 @@ Namespace Layouts
     ''' Clones of this class are built by Transformer(Of ContainerType), so they come back as the
     ''' generic transformer type.
     ''' </summary>
-    <Serializable()>
-    Public Class _1PhTransformer
+    
+    Partial Public Class _1PhTransformer
         Inherits Transformer(Of Container(Of CircuitOM))
-        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
 
         Public Sub New(ByVal source_kind As String)
             MyBase.New(source_kind)
@@ -270,15 +206,8 @@ Namespace Layouts
 
     End Class
 
-    <Serializable()> _
-    Public Class _3PhTransformer
+    Partial Public Class _3PhTransformer
         Inherits Transformer(Of WaysContainerST3(Of CircuitOM))
-        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
 
         Public Sub New(ByVal source_kind As String)
             MyBase.New(source_kind)
@@ -292,15 +221,8 @@ Namespace Layouts
 
 
     End Class
-    <Serializable()> _
-        Public Class Transformer(Of ContainerType As {BasicContainer(Of CircuitOM), New})
+        Partial Public Class Transformer(Of ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of BasicFeeder(Of PelmeRa.VDFTypes.Transformer, PolyLine), ContainerType)
-        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
         Public Sub New(ByVal cp As Transformer(Of ContainerType))
             MyBase.New(cp)
         End Sub
@@ -326,15 +248,8 @@ Namespace Layouts
     ''' TransformerB derives from BaseExtensionSwitchboard, whereas Transformer derives from
     ''' BaseExtensionBoard.
     ''' </summary>
-    <Serializable()> _
-        Public Class TransformerB(Of ContainerType As {BasicContainer(Of CircuitOM), New})
+        Partial Public Class TransformerB(Of ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionSwitchboard(Of BasicFeeder(Of PelmeRa.VDFTypes.TransformerB, PolyLine), ContainerType)
-        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
         Public Sub New(ByVal cp As TransformerB(Of ContainerType))
             MyBase.New(cp)
         End Sub
@@ -355,15 +270,8 @@ Namespace Layouts
             Return New TransformerB(Of ContainerType)(Me, InitializationMethod.Normal)
         End Function
     End Class
-    <Serializable()> _
-        Public Class _3PhTransformerB
+        Partial Public Class _3PhTransformerB
         Inherits TransformerB(Of WaysContainerST3(Of CircuitOM))
-        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
         Public Sub New(ByVal cp As _3PhTransformerB)
             MyBase.New(cp)
         End Sub
@@ -388,16 +296,8 @@ Namespace Layouts
         End Function
 
     End Class
-    <Serializable()> _
-        Public Class _1PhTransformerB
+        Partial Public Class _1PhTransformerB
         Inherits TransformerB(Of ContainerST1(Of CircuitOM))
-
-        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
         Public Sub New(ByVal cp As _1PhTransformerB)
             MyBase.New(cp)
         End Sub
@@ -417,16 +317,12 @@ Namespace Layouts
             Return New _1PhTransformerB(Me, InitializationMethod.Normal)
         End Function
     End Class
-    <Serializable()> _
-       Public Class FloatingLoad(Of ContainerType As {BasicContainer(Of CircuitOM), New})
+       Partial Public Class FloatingLoad(Of ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of BasicFeeder(Of PelmeRa.VDFTypes.FloatingLoad, PolyLine), ContainerType)
         Implements PelmeRa.Primitives.FloatingLoadOM
 
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
         End Sub
         Public Sub New(ByVal cp As FloatingLoad(Of ContainerType))
             MyBase.New(cp)
@@ -448,14 +344,11 @@ Namespace Layouts
         End Function
     End Class
 
-    <Serializable()>
-    Public Class _3PhFloatingLoad
+    
+    Partial Public Class _3PhFloatingLoad
         Inherits FloatingLoad(Of WaysContainerST3(Of CircuitOM))
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
         End Sub
         Public Sub New(ByVal cp As _3PhFloatingLoad)
             MyBase.New(cp)
@@ -477,14 +370,11 @@ Namespace Layouts
         End Function
 
     End Class
-    <Serializable()>
-    Public Class _1PhFloatingLoad
+    
+    Partial Public Class _1PhFloatingLoad
         Inherits FloatingLoad(Of ContainerST1(Of CircuitOM))
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
         End Sub
         Public Sub New(ByVal cp As _1PhFloatingLoad)
             MyBase.New(cp)
@@ -507,15 +397,9 @@ Namespace Layouts
 
     End Class
 
-    <Serializable()>
-    Public Class MotorStarter(Of ContainerType As {BasicContainer(Of CircuitOM), New})
+    
+    Partial Public Class MotorStarter(Of ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of BasicFeeder(Of PelmeRa.VDFTypes.MotorStarter, PolyLine), ContainerType)
-        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
         Public Sub New(ByVal cp As MotorStarter(Of ContainerType))
             MyBase.New(cp)
         End Sub
@@ -534,12 +418,6 @@ Namespace Layouts
         Public Sub New(ByVal source_kind As String, ByVal _T1 As Algo.Relative)
             MyBase.New(source_kind, _T1)
             __acting_extension = True
-        End Sub
-        ''' <summary>
-        ''' Empty override, so way visibility handling does nothing for motor starters.
-        ''' </summary>
-        Public Overrides Sub _way_visibility_handler()
-
         End Sub
         ''' <summary>
         ''' Rebuilds who._ways for one way of the motor starter and installs a bridge across that
@@ -658,28 +536,14 @@ Namespace Layouts
         Public Overrides Function clone_no_children() As PelmeRa.Primitives.ExposedLayoutOM
             Return New MotorStarter(Of ContainerType)(Me, InitializationMethod.Normal)
         End Function
-        Public Overrides Sub _AddNode(node As ElectricalOMCommon.Tree.TreeNode)
-            MyBase._AddNode(node)
-            ' Post-add calculations run only when the starter sits in a busbar trunking section,
-            ' and they are skipped while Copying is set.
-            If Not Me.Copying AndAlso TypeOf Me.Group Is BusBarTrunkingSectionOM Then
-                _post_add_calculations(node)
-            End If
-        End Sub
     End Class
     ''' <summary>
     ''' Clones come back as MotorStarter(Of Container(Of CircuitOM)), because this class does not
     ''' override clone.
     ''' </summary>
-    <Serializable()>
-    Public Class _1PhMotorStarter
+    
+    Partial Public Class _1PhMotorStarter
         Inherits MotorStarter(Of Container(Of CircuitOM))
-        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
 
         Public Sub New(ByVal source_kind As String)
             MyBase.New(source_kind)

@@ -140,20 +140,6 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, VDF_PRS.Fe
         Return System.Math.Sqrt(((_a.X - _b.X) * (_a.X - _b.X)) + ((_a.Y - _b.Y) * (_a.Y - _b.Y)))
     End Function
     ''' <summary>
-    ''' The input list itself is returned when it is empty or start is Nothing. Otherwise a
-    ''' reordered copy is returned, and a tie keeps the original order.
-    ''' </summary>
-    Protected Shared Function _points_from_for_jb(_points As List(Of gPoint), _start As gPoint) As List(Of gPoint)
-        ' Orient points so start of shape is near start.
-
-        If _points Is Nothing OrElse _points.Count = 0 OrElse _start Is Nothing Then Return _points
-
-        Dim _points_local As New List(Of gPoint)(_points)
-        If _distance_for_jb(_points_local(_points_local.Count - 1), _start) < _distance_for_jb(_points_local(0), _start) Then _points_local.Reverse()
-
-        Return _points_local
-    End Function
-    ''' <summary>
     ''' Any failure, such as a negative index overflowing CUShort, returns Nothing, so callers must
     ''' check for it.
     ''' </summary>
@@ -221,7 +207,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, VDF_PRS.Fe
 
         Me._lay_out_here_for_jb(_upstream_circuit)
 
-        Dim _node_for_new_circuit As New ElectricalOMCommon.DistributionBoard
+        Dim _node_for_new_circuit As New ElectricalOMCommon.db
         With _node_for_new_circuit
             .type = node.type
             .Color = node.Color
@@ -561,7 +547,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, VDF_PRS.Fe
         _parent._recreate_db_labels()
         _node_for_new_circuit._FixDBWays(False)
         ' Setting up the jb circuit may have changed the ways of the node.
-        TryCast(Me.TreeNode, ElectricalOMCommon.DistributionBoard)?._FixDBWays(False)
+        TryCast(Me.TreeNode, ElectricalOMCommon.db)?._FixDBWays(False)
         ' The new board takes the undo state captured from the upstream circuit.
         _parent._undo_active = _upstream_undo
         Return _target

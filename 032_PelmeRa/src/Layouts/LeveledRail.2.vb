@@ -16,8 +16,7 @@ Namespace Layouts
     ''' low voltage panelboards.
     ''' </summary>
     ''' <remarks></remarks>
-    <Serializable()> _
-    Public Class LeveledRail(Of ContainerType As {BasicContainer(Of CircuitOM), New})
+    Partial Public Class LeveledRail(Of ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits ExtendedSourceToGroup(Of Elements.LeveledFeeder, ContainerType)
         Implements LeveledOM
 
@@ -25,23 +24,6 @@ Namespace Layouts
         '<summary>Lower levels of this rail</summary>
         '------------------------------------------------------------------------------
         Protected _lower_levels As List(Of VDFTypes.LowerLeveledFeeder)
-
-        '----------------------------------------------------------------------------
-        '<summary>Ways per level</summary>
-        '<remarks>This variable ignores the feeders, which actually store all the data for this
-        'leveled rail, since this number is assumed to be the same for all levels</remarks>
-        '------------------------------------------------------------------------------
-        Protected _ways_per_level As UInteger
-
-        ''' <summary>
-        ''' Holds the number of lower levels, which is the total level count minus one. 0 means
-        ''' there is no lower level. Every "_number_of_levels &lt;= 0" test in this class therefore
-        ''' means "behave like an ordinary rail", because a UInteger cannot be negative.
-        ''' </summary>
-        Protected _number_of_levels As UInteger
-        Protected _former_number_of_levels As Integer
-
-        Protected _padding_between_levels As Double
 
         ''' <summary>
         ''' Not written by GetObjectData. Every constructor, including the deserialization one,
@@ -77,7 +59,7 @@ Namespace Layouts
 
 #Region " Public Properties "
 
-        Public Property padding_between_levels() As Double Implements LeveledOM._padding_between_levels
+        Public Property padding_between_levels() As Double Implements LeveledOM._padding_between_levels, Primitives.LeveledOM.padding_between_levels
             Get
                 ' The getter writes back a minimum of 2. A zero read from a stream without this
                 ' entry therefore reads as 2, and the raised value is what is serialized next.
@@ -99,22 +81,6 @@ Namespace Layouts
 
 #Region " Special Constructors "
 
-        '----------------------------------------------------------------------------
-        '<summary>Called after the object has been deserialized.</summary>
-        '<param name="context">Streaming context.</param>
-        '<remarks>Reconnects the graphics handlers of all lower levels and resets their reference
-        ' to the source.</remarks>
-        '------------------------------------------------------------------------------
-        <OnDeserialized()> _
-        Public Sub OnDeserializedLeveledRailCallback(ByVal context As StreamingContext)
-            ' Lower levels come back from the stream without their graphics handlers, and ref
-            ' points nowhere. _lower_levels must have been present in the stream, because the loop
-            ' does not accept Nothing.
-            For Each _feeder As VDFTypes.LowerLeveledFeeder In _lower_levels
-                _source._connect_graphics_handlers_internal(_feeder)
-                _feeder.ref = _source
-            Next
-        End Sub
 
 #End Region
 
@@ -136,26 +102,6 @@ Namespace Layouts
 
 #Region " Serialization Routines "
 
-        '----------------------------------------------------------------------------
-        '<summary>Stores data into info</summary>
-        '<param name="info">Serialization information.</param>
-        '<param name="context">Streaming context.</param>
-        '<remarks>Stores all lower level related data</remarks>
-        '------------------------------------------------------------------------------
-        Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-
-            ' The list elements themselves must be serializable. The padding is written raw, and
-            ' the property getter raises it to at least 2 when read.
-            info.AddValue("_lower_levels", _lower_levels)
-            info.AddValue("_ways_per_level", _ways_per_level)
-            info.AddValue("_number_of_levels", _number_of_levels)
-            info.AddValue("_former_number_of_levels", _former_number_of_levels)
-
-            info.AddValue("_former_number_of_levels_invalid", _former_number_of_levels_invalid)
-
-            info.AddValue("_padding_between_levels", _padding_between_levels)
-        End Sub
 
         '----------------------------------------------------------------------------
         '<summary>Deserialization constructor.</summary>
@@ -194,8 +140,6 @@ Namespace Layouts
 
 #Region " Sizing "
 
-        Protected Overrides Sub Size()
-        End Sub
 
 #End Region
 
@@ -228,17 +172,6 @@ Namespace Layouts
             _former_number_of_levels = -1
             _former_number_of_levels_invalid = False
         End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Constructor</summary>
-        '------------------------------------------------------------------------------
-        Public Sub New(ByVal source_kind As String)
-            MyBase.New(source_kind)
-            _LeveledRailDefaults()
-            ' Runs after _LeveledRailDefaults, so the resize finds an empty level list and a zero
-            ' level count.
-            _resize_graphic_extended()
-        End Sub
         '----------------------------------------------------------------------------
         '<summary>Constructor</summary>
         '<remarks>
@@ -250,24 +183,6 @@ Namespace Layouts
             MyBase.New(source_kind, T1)
             _LeveledRailDefaults()
             _resize_graphic_extended()
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Duplicates all lower levels from other rail</summary>
-        '------------------------------------------------------------------------------
-        Protected Sub _clone_levels_from_other_rail(ByVal cp As LeveledRail(Of ContainerType))
-
-            'First create a list of clones of the other rail's lower levels
-            _lower_levels = New List(Of VDFTypes.LowerLeveledFeeder)(cp._clone_levels.Values)
-
-            'Connect the graphics handlers then set the reference to source
-            For Each _feeder As VDFTypes.LowerLeveledFeeder In _lower_levels
-                ' Each clone is connected to this rail's source and added to its group. The clones
-                ' from _clone_levels are not connected to anything.
-                _source._connect_graphics_handlers_internal(_feeder)
-                _feeder.ref = _source
-                _RAddItem(_feeder)
-            Next
         End Sub
 
         '----------------------------------------------------------------------------
@@ -299,14 +214,6 @@ Namespace Layouts
                 _clone_levels_from_other_rail(cp)
             End If
         End Sub
-        '----------------------------------------------------------------------------
-        '<summary>Copies this particular leveled rail</summary>
-        '<returns>A copy of this leveled rail</returns>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Public Overrides Function clone() As ExposedOM
-            Return New LeveledRail(Of ContainerType)(Me)
-        End Function
 
         Public Overrides Function clone_no_children() As ExposedLayoutOM
             ' Normal initialization still clones every lower level. Only the children handled by
@@ -346,12 +253,6 @@ Namespace Layouts
 
 #Region " Graphics "
 
-        '----------------------------------------------------------------------------
-        '<summary>Updates the shape of this leveled rail to the underlying mivitro object.</summary>
-        '------------------------------------------------------------------------------
-        Public Overrides Sub _update_shape_to_vdgroup()
-            MyBase._update_shape_to_vdgroup()
-        End Sub
 
 #End Region
 
@@ -401,44 +302,6 @@ Namespace Layouts
 
 #Region " Level Maintenance routines "
 
-        '----------------------------------------------------------------------------
-        '<summary>Adds a given level to the top level vd group associated to this leveled feeder.
-        '</summary>
-        '<param name="_level">Level to be added to document</param>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Sub _add_level_to_document(ByVal _level As VDFTypes.LowerLeveledFeeder)
-            If Document IsNot Nothing Then
-                ' Removing first keeps the level from being listed twice in the layout's entities.
-                ' Without a Document the level is neither added nor given a layer.
-                _remove_level_to_document(_level)
-                _level.Deleted = False
-                _level.SetUnRegisterDocument(Document)
-                _level.setDocumentDefaults()
-                Document.ActiveLayOut.Entities.AddItem(_level)
-                _level.Layer = Layer
-            End If
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Removes a given level to the top level vd group associated to this leveled feeder.
-        '</summary>
-        '<param name="_level">Level to be removed to document</param>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Sub _remove_level_to_document(ByVal _level As VDFTypes.LowerLeveledFeeder)
-
-            If Document IsNot Nothing Then
-                ' Removal of a level that is not in the entities is ignored. It is still marked
-                ' Deleted.
-                Try
-                    Document.ActiveLayOut.Entities.RemoveItem(_level)
-
-                Catch
-                End Try
-                _level.Deleted = True
-            End If
-        End Sub
 
         '----------------------------------------------------------------------------
         '<summary>Inserts a new level in the level serving chane.</summary>
@@ -500,7 +363,7 @@ Namespace Layouts
         '------------------------------------------------------------------------------
         Public Overrides Function _determine_level_and_local_index(ByVal _global_index As UInteger, _
                                                                    ByRef _level_index As Integer, _
-                                                                   ByRef _local_index As Integer) As VDFTypes.LowerLeveledFeeder
+                                                                   ByRef _local_index As Integer) As VDFTypes.LowerLeveledFeeder Implements Primitives.LeveledOM._determine_level_and_local_index
             'Returns the graphic (index = -1 for associated to this level, 0 for the first lower level
             'etc...
 
@@ -554,43 +417,6 @@ Namespace Layouts
 
 #Region " Layer-Related Operations "
 
-        '----------------------------------------------------------------------------
-        '<summary>Sets the layer for all levels in this leveled rail</summary>
-        '<param name="layer">Layer to be set for this leveled rail</param>
-        '------------------------------------------------------------------------------
-        Protected Overrides Sub MakeLayerInternal(ByVal layer As vdLayer, ByVal _post_op As Boolean)
-            ' The base sets the top level's layer and the loop covers the lower levels. Each level
-            ' passes its layer on to its own children.
-            MyBase.MakeLayerInternal(layer, _post_op)
-            For Each _level As VDFTypes.LowerLeveledFeeder In _lower_levels
-                'will update layers of all children
-                _level.Layer = layer
-            Next
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Sets the layer for this leveled rail and underlying levels and ways</summary>
-        '<param name="_layer">Layer to be set for this leveled rail</param>
-        '<remarks>Used For Undo/Redo System
-        '</remarks>
-        Public Overridable Sub _set_layer_for_undo_action(ByVal _layer As vdLayer)
-            ' Sets layers directly, with no undo step, because this is called while replaying
-            ' undo.
-            _source.Internal.Layer = _layer
-            For Each _level As VDFTypes.LowerLeveledFeeder In _lower_levels
-                _level.Layer = _layer
-            Next
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Stores the layer for undo of current operation</summary>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Overrides Sub _store_layer_for_undo()
-            ' Records the layer of the whole rail, lower levels included, as a single undo action.
-            Dim x As New LeveledLayerUndoAction(Me, Layer)
-            _add_undo_item(x)
-        End Sub
 #End Region
 
 #Region " BoundingBox routines "
@@ -647,13 +473,6 @@ Namespace Layouts
 #End Region
 
 #Region "Function _has_graphic_for_undo "
-        '----------------------------------------------------------------------------
-        '<summary>Verifies that the undo history stored current lower level figures</summary>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Overrides Function _has_graphic_for_undo() As Boolean
-            Return _undo_history._has_leveled_graphic
-        End Function
 #End Region
 
 #Region "Function _create_undo_graphic"
@@ -672,7 +491,7 @@ Namespace Layouts
         ''' Keys are the current levels and values are their clones, so callers can map each old
         ''' level to its copy. Entries that are Nothing are skipped.
         ''' </summary>
-        Protected Function _clone_levels() As Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder) Implements LeveledOM._clone_levels
+        Protected Function _clone_levels() As Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder) Implements LeveledOM._clone_levels, Primitives.LeveledOM._clone_levels
             Dim out As New Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder)
             For Each _feeder As VDFTypes.LowerLeveledFeeder In _lower_levels
                 If (_feeder IsNot Nothing) Then
@@ -681,15 +500,6 @@ Namespace Layouts
             Next
             Return out
         End Function
-
-        '----------------------------------------------------------------------------
-        '<summary>Updates the shapes of the given levels to the underlying mivitro objects</summary>
-        '<param name="_levels">Levels to be set for this leveled rail</param>
-        '<remarks>Used For Undo/Redo System
-        '</remarks>
-        Public Overridable Sub _update_leveled_shapes_to_vdgroup(ByVal _levels As Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder))
-            MyBase._update_leveled_shapes_to_vdgroup(Me, _levels)
-        End Sub
 
 #End Region
 
@@ -700,7 +510,7 @@ Namespace Layouts
         ''' entries. The new levels reach the document through _post_document.
         ''' </summary>
         Public Sub _replace_leveled_graphics(ByVal _graphic As VDFTypes.BaseShape, _
-                                             ByVal _levels As Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder))
+                                             ByVal _levels As Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder)) Implements Primitives.LeveledOM._replace_leveled_graphics
             MyBase._replace_graphic(_graphic)
 
             'Remove the original pointers with the document
@@ -747,27 +557,10 @@ Namespace Layouts
         End Sub
 
         '----------------------------------------------------------------------------
-        '<summary>This routine sets the reference of every element to the feeder
-        '</summary>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Public Overrides Sub _finish_undo_redo()
-            ' Levels restored by undo or redo get their ref and handlers back, and block labels
-            ' are rechecked. _lower_levels must not contain Nothing here.
-            MyBase._finish_undo_redo()
-            'Reinstate connection handlers for all lower level groups
-            For Each _lower_level As VDFTypes.LowerLeveledFeeder In _lower_levels
-                _lower_level.ref = _source
-                _source._connect_graphics_handlers_internal(_lower_level)
-                _lower_level._check_for_block_labels_incl()
-            Next
-        End Sub
-
-        '----------------------------------------------------------------------------
         '<summary>Checks levels for block labels changes</summary>
         '<remarks></remarks>
         '------------------------------------------------------------------------------
-        Public Sub _check_levels_for_block_labels_incl()
+        Public Sub _check_levels_for_block_labels_incl() Implements LeveledOM._check_levels_for_block_labels_incl
             ' The top feeder is checked as well as every non-Nothing lower level.
             Internal._check_for_block_labels_incl()
             For Each _lower_level As VDFTypes.LowerLeveledFeeder In _lower_levels
@@ -803,46 +596,6 @@ Namespace Layouts
                     _remove_level_to_document(_level)
                 End If
             Next
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Adds this groups graphic to the document object</summary>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Public Overrides Sub AddFigure()
-            MyBase.AddFigure()
-            ' Lower levels are separate document entities and must be added beside the base
-            ' figure.
-            _add_levels_to_document()
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Removes this groups graphic from the document object</summary>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Public Overrides Sub RemoveFigure()
-            MyBase.RemoveFigure()
-            ' Lower levels leave the document along with the base figure.
-            _remove_levels_to_document()
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Removes all lower levels of this leveled rail from the underlying document during cleanup </summary>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Overrides Sub _DisposeStepThree()
-            MyBase._DisposeStepThree()
-            _remove_levels_to_document()
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Posts the document after an undo/redo operation </summary>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Overrides Sub _post_document()
-            MyBase._post_document()
-            ' Levels swapped in by _replace_leveled_graphics enter the document here.
-            _add_levels_to_document()
         End Sub
 
 #End Region
@@ -882,30 +635,6 @@ Namespace Layouts
 
         End Property
 
-        '----------------------------------------------------------------------------
-        '<summary>Displacement shifts all devices up in the icon</summary>
-        '<param name="_cond">Boolean condition set to false</param>
-        '<param name="value">shift amount</param>
-        '------------------------------------------------------------------------------
-        Public Overrides WriteOnly Property Displacement(Optional ByVal _cond As Boolean = False) As Object
-            Set(ByVal value As Object)
-                ' The ECS matrix undo state is recorded before the base displacement changes it.
-                _check_undo_ecs_matrix()
-                MyBase.Displacement(_cond) = value
-            End Set
-        End Property
-
-        '----------------------------------------------------------------------------
-        '<summary>QuickDisplacement shifts all devices up in the icon</summary>
-        '<param name="value">shift amount</param>
-        '------------------------------------------------------------------------------
-        Public Overrides WriteOnly Property QuickDisplacement() As Object
-            Set(ByVal Value As Object)
-                _check_undo_ecs_matrix()
-                MyBase.QuickDisplacement = Value
-            End Set
-        End Property
-
 
 #End Region
 
@@ -938,7 +667,7 @@ Namespace Layouts
         ''' This is the inverse of _determine_level_and_local_index. _level must be in
         ''' _lower_levels, and the index is found by reference, not by equality.
         ''' </summary>
-        Public Function _fetch_index_global(ByVal _level As VDFTypes.LowerLeveledFeeder, ByVal _local_index As Integer) As Integer
+        Public Function _fetch_index_global(ByVal _level As VDFTypes.LowerLeveledFeeder, ByVal _local_index As Integer) As Integer Implements Primitives.LeveledOM._fetch_index_global
             Dim i As Integer = _local_index + _source.Internal._number_of_ways
             Dim _counter As Integer = 0
             Dim _level_from_list As VDFTypes.LowerLeveledFeeder = _lower_levels(_counter)
@@ -954,70 +683,6 @@ Namespace Layouts
 
 #Region " Layout Handler Routines "
 
-        '----------------------------------------------------------------------------
-        '<summary>Layout a given final circuit at a given position in the underlying circuits
-        ' container</summary>
-        '<param name="_circuit">Final circuit</param>
-        '<param name="_index">index of final circuit</param>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Overrides Sub _do_the_layout_final_circuit(ByVal _circuit As CircuitOM, ByVal _index As Integer)
-
-            _check_undo()
-
-            ' With no lower levels the rail behaves as a plain rail and the base layout applies.
-            If _number_of_levels <= 0 Then
-                MyBase._do_the_layout_final_circuit(_circuit, _index)
-                Exit Sub
-            End If
-
-            'Will need to play the actual layout in this case
-            'was changed to include the extensions
-            Dim _atoms_by_level As Dictionary(Of VDFTypes.MixedFeeder, IEnumerable(Of CircuitOM)) = _obtain_atoms_extended_by_level_internal(Atoms, ManagedSwitchboards)
-
-            'Index less than 0 for placeholder disposal
-            If _index < 0 Then Exit Sub
-
-            Dim _feeder_level_index As Integer 'will never be less than -1
-            Dim _local_index As Integer 'will never be less than -1
-            Dim _level As VDFTypes.LowerLeveledFeeder = _determine_level_and_local_index(_index, _feeder_level_index, _local_index)
-            If _level IsNot Nothing Then
-                _playout_final_circuit_extension_board(_atoms_by_level(_level), _circuit, _index, Internal, _
-                                fpX, fpY, _level._BigBox)
-            Else
-                ' Values(0) is the top feeder's list, because Internal is the first key inserted
-                ' by _obtain_atoms_extended_by_level_internal.
-                _playout_final_circuit_extension_board(_atoms_by_level.Values(0), _circuit, _index, Internal, _
-                                fpX, fpY, Internal._BigBox)
-            End If
-        End Sub
-
-        Protected Overrides Sub _do_the_layout_final_circuit_from_extension_board(ByVal _circuit As CircuitOM, _
-                                                                              ByVal _index As Integer, _
-                                                                              ByVal _extension_board As LayoutOM, _
-                                                                              ByVal _extension_index As UInteger)
-            _check_undo()
-            If _number_of_levels <= 0 Then
-                MyBase._do_the_layout_final_circuit_from_extension_board(_circuit, _index, _extension_board, _extension_index)
-                Exit Sub
-            End If
-
-            Dim _atoms_by_level As Dictionary(Of VDFTypes.MixedFeeder, IEnumerable(Of CircuitOM)) = _obtain_atoms_extended_by_level_internal(Atoms, ManagedSwitchboards)
-
-            Dim _feeder_level_index As Integer 'will never be less than -1
-            Dim _local_index As Integer 'will never be less than -1
-            ' The level is found from the board's slot on this rail (_extension_index), not from
-            ' the circuit's own index.
-            Dim _level As VDFTypes.LowerLeveledFeeder = _determine_level_and_local_index(_extension_index, _feeder_level_index, _local_index)
-            If _level IsNot Nothing Then
-                _playout_final_circuit_extension_board(_atoms_by_level(_level), _circuit, _index, _extension_board.Internal, _
-                                fpX, fpY, _level._BigBox)
-            Else
-                _playout_final_circuit_extension_board(_atoms_by_level.Values(0), _circuit, _index, _extension_board.Internal, _
-                                fpX, fpY, Internal._BigBox)
-            End If
-
-        End Sub
 
         '----------------------------------------------------------------------------
         '<summary>Returns graphic localized at given index.</summary>
@@ -1291,233 +956,12 @@ Namespace Layouts
 
         End Sub
 
-        '----------------------------------------------------------------------------
-        '<summary>Layout a given final circuit at a given position and update lower levels
-        ' accordingly</summary>
-        '<param name="circuit">Final circuit</param>
-        '<param name="index">index of final circuit</param>
-        '<remarks>Does not repeat all the actions of the standard layout function for
-        'bars or buses. In this case we want a different behavior</remarks>
-        '------------------------------------------------------------------------------
-        Public Overrides Sub LayoutFinalCircuit(ByVal circuit As CircuitOM, ByVal index As UInteger, _
-                                                Optional ByVal _handle_adjustment As Boolean = True)
-            ' The base layout runs first. Then only the levels below the one holding the circuit
-            ' move; a circuit on the top feeder moves every lower level.
-            _check_undo()
-            MyBase.LayoutFinalCircuit(circuit, index, _handle_adjustment)
-
-            If _number_of_levels <= 0 Then
-                Exit Sub
-            End If
-
-            Dim _feeder_level_index As Integer 'will never be less than -1
-            Dim _local_index As Integer 'will never be less than -1
-            _determine_level_and_local_index(index, _feeder_level_index, _local_index)
-            ' A circuit on level 1, for example, repositions levels 2 onward against level 1.
-            If _feeder_level_index >= 0 Then
-                _reposition_lower_levels(_feeder_level_index)
-            Else
-                _reposition_lower_levels()
-            End If
-
-        End Sub
-
-        Public Overrides Sub LayoutFinalCircuit(ByVal circuit As CircuitOM, _
-                                                Optional ByVal _handle_adjustment As Boolean = True)
-            _check_undo()
-            MyBase.LayoutFinalCircuit(circuit, _handle_adjustment)
-
-            If _number_of_levels <= 0 Then
-                Exit Sub
-            End If
-
-            Dim _feeder_level_index As Integer 'will never be less than -1
-            Dim _local_index As Integer 'will never be less than -1
-            _determine_level_and_local_index(_index_of(circuit), _feeder_level_index, _local_index)
-            If _feeder_level_index >= 0 Then
-                _reposition_lower_levels(_feeder_level_index)
-            Else
-                _reposition_lower_levels()
-            End If
-
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Layout a given final circuit at a given position and update lower levels
-        ' accordingly. In this case this circuit comes from an extension board and is 
-        ' given with extension board data.</summary>
-        '<param name="circuit">Final circuit</param>
-        '<param name="index">index of final circuit</param>
-        '<param name="_extension_board">The extension board layout from which this final
-        ' circuit is being layed out</param>
-        '<param name="_extension_index">Supply index in extension board from which final 
-        'circuit is being laid out</param>
-        '<remarks>Does not repeat all the actions of the standard layout function for
-        'bars or buses. In this case we want a different behavior</remarks>
-        '------------------------------------------------------------------------------
-        Public Overrides Sub LayoutFinalCircuitFromExtensionBoard(ByVal circuit As CircuitOM, ByVal index As UInteger,
-                                                                  ByVal _extension_board As LayoutOM, ByVal _extension_index As UInteger,
-                                                                  Optional ByVal _handle_adjustment As Boolean = True)
-            _check_undo()
-            MyBase.LayoutFinalCircuitFromExtensionBoard(circuit, index, _extension_board, _extension_index, _handle_adjustment)
-
-            If _number_of_levels <= 0 Then
-                Exit Sub
-            End If
-
-            Dim _feeder_level_index As Integer 'will never be less than -1
-            Dim _local_index As Integer 'will never be less than -1
-            ' The affected level comes from the extension board's slot, not from the circuit
-            ' index.
-            _determine_level_and_local_index(_extension_index, _feeder_level_index, _local_index)
-            If _feeder_level_index >= 0 Then
-                _reposition_lower_levels(_feeder_level_index)
-            Else
-                _reposition_lower_levels()
-            End If
-
-        End Sub
-
 #End Region
 
 #Region "Levels Maintenance Routines "
 
 #Region "Routines to set _ways_per_level and _number_of_levels for the standard layout "
 
-        Public Function _set_number_of_levels(ByVal _new_number_of_levels As UInteger) As Boolean
-
-            'Exit false if invalid number of levels
-            If Not _acceptable_number_of_levels(_new_number_of_levels) Then Return False
-
-            'Prepare for undo/redo system
-            _check_undo()
-
-            ' The argument counts every level including the top one, but _number_of_levels stores
-            ' only the levels below the top. For example, _set_number_of_levels(3) stores 2, and
-            ' _set_number_of_levels(1) stores 0, which means a plain single-level rail.
-            _new_number_of_levels -= 1
-            _former_number_of_levels_invalid = False
-            _former_number_of_levels = _number_of_levels
-            _number_of_levels = _new_number_of_levels
-            _compute_ways_per_level(_new_number_of_levels, _ways_per_level)
-            Modules = Atoms.Length
-
-            Return True
-
-        End Function
-
-        '----------------------------------------------------------------------------
-        '<summary>Computes the number of levels the given input given the number of modules</summary>
-        '<param name="_length">length of this leveled rail in units of modules</param>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Function _compute_number_of_levels(ByVal _length As UInteger) As UInteger
-
-            'Backend method
-            Dim _number_value As UInteger = _number()
-
-            ' Returns the number of lower levels (total minus one) needed for _length modules at
-            ' the current _ways_per_level. Example with _number 1 and 6 ways: 14 gives
-            ' floor(14/6)=2, a remainder of 2 adds one, and minus one gives 2. 12 gives 2 and no
-            ' remainder, so 1.
-            Dim _double_number_of_levels As Double = _length / _number_value
-
-
-            _compute_number_of_levels = Math.Floor(_double_number_of_levels / _ways_per_level)
-            Dim _unit_computation As UInteger = _compute_number_of_levels * _ways_per_level * _number_value
-
-            Dim _remainder_condition As Boolean = 0 < _length - _unit_computation
-
-            ' True converts to 1 and False to 0, so this adds one level only when a partial level
-            ' is left over.
-            _compute_number_of_levels += Convert.ToInt16(_remainder_condition)
-            ' With _length 0 this subtracts 1 from a UInteger 0 and throws OverflowException. A
-            ' _ways_per_level of 0 fails the same way through the Infinity quotient, so both must
-            ' be positive.
-            _compute_number_of_levels -= 1
-        End Function
-
-        '----------------------------------------------------------------------------
-        '<summary>Converts a given number of levels into a number of ways per level
-        ' for improved performance in the standard layout functions.</summary>
-        '<param name="_number_of_levels">Number of levels </param>
-        '<param name="_ways_per_level">Number of ways per level</param>
-        '<returns>True if and only if a solution was found for the number of ways per level</returns>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Function _compute_ways_per_level(ByVal _number_of_levels As UInteger, _
-                                                   ByRef _ways_per_level As UInteger) As Boolean
-
-            'Check if enough levels provided for existent layout
-            Dim _number_of_atoms As UInteger = Atoms.Length
-
-            'We compute the max number of levels for this project
-            Dim _levels_from_length As Long = _number_of_levels + 1
-            'No more levels available than the maximum levels for layout
-            If _levels_from_length > Math.Ceiling(_number_of_atoms / (1 * _number)) Then
-                ' The parameter _number_of_levels is the stored lower-level count, so
-                ' _levels_from_length is the total. The total may not exceed the way count. With 0
-                ' atoms every request fails, and with 18 atoms and _number 3 at most 6 levels are
-                ' accepted.
-                Return False
-            End If
-
-            'Special case when _levels_from_length = 1
-            If _levels_from_length = 1 Then
-                ' A single level takes every way. The Double quotient is assigned to UInteger and
-                ' rounds, so 20 atoms with _number 3 give 7.
-                _ways_per_level = _number_of_atoms / _number
-                Return True
-            End If
-
-            ' The ByRef parameter _ways_per_level shadows the field. Callers that pass the field
-            ' see it change only on a True result.
-            Dim w As UInteger
-            'Look for solution to division of levels problem
-            If Helper._number_of_ways_divides_cleanly_across_levels(_number_of_atoms, _levels_from_length, w, _number) Then
-                'Then this gives a solution for the number of ways per level
-                _ways_per_level = w
-                Return True
-            End If
-
-            'Special case when number of levels is equal to 2
-            If _levels_from_length = 2 Then
-                ' Two levels with no clean split share the ways rounded up. A quotient of 7 gives
-                ' Ceiling(3.5) = 4 ways per level. Fewer than 2 ways cannot make two levels.
-                Dim q As Double = _number_of_atoms / _number
-                If q >= 2 Then
-                    w = Math.Ceiling(q / _levels_from_length)
-                    _ways_per_level = w
-                    Return True
-                End If
-                Return False
-            End If
-
-            'Case when the ways do not divide cleanly across one level less
-            If Not Helper._number_of_ways_divides_cleanly_across_levels(_number_of_atoms, _levels_from_length - 1, w, _number) Then
-                ' Sizes the levels as if there were one fewer, and the last level takes what is
-                ' left. For example, 14 atoms, _number 1 and 4 levels give floor(14/3) = 4 ways
-                ' per level, leaving 2.
-                _ways_per_level = Math.Floor(_number_of_atoms / (_levels_from_length - 1) / _number)
-                Return True
-            End If
-
-            'Therefore there did not exist a solution to the problem if this point is reached
-            Return False
-
-        End Function
-
-        '----------------------------------------------------------------------------
-        '<summary>Computes the number of modules assuming the number of 
-        ' ways per level is given, the number of levels is then dependent and assumed already 
-        ' set.</summary>
-        '<returns>Number of Modules Per Level</returns>
-        '<remarks>This function does not change _ways_per_level or _number_of_levels in any sense it only returns
-        'the desired value</remarks>
-        '------------------------------------------------------------------------------
-        Protected Function _compute_modules_per_level() As UInteger
-            Return _ways_per_level * _number
-        End Function
 
 #End Region
 
@@ -1576,7 +1020,7 @@ Namespace Layouts
         '----------------------------------------------------------------------------
         '<summary>Obtains atoms extended by level, included also the extensions for each atom</summary>
         '------------------------------------------------------------------------------
-        Protected Overridable Function _obtain_atoms_extended_by_level() As Dictionary(Of VDFTypes.MixedFeeder, IEnumerable(Of PelmeRa.Primitives.CircuitOM)) Implements LeveledOM._obtain_atoms_extended_by_level
+        Protected Overridable Function _obtain_atoms_extended_by_level() As Dictionary(Of VDFTypes.MixedFeeder, IEnumerable(Of PelmeRa.Primitives.CircuitOM)) Implements LeveledOM._obtain_atoms_extended_by_level, Primitives.LeveledOM._obtain_atoms_extended_by_level
             Return _obtain_atoms_extended_internal(Atoms, ManagedSwitchboards)
         End Function
 
@@ -1735,33 +1179,6 @@ Namespace Layouts
         End Sub
 
         ''' <summary>
-        ''' length is not read. The outcome depends only on Atoms.Length and the level count. The
-        ''' field passed ByRef is updated only when True is returned.
-        ''' </summary>
-        Protected Function _possible_to_retain_number_of_levels(ByVal length As UInteger, ByVal _former_number_of_levels As UInteger, ByRef _ways_per_level As UInteger) As Boolean
-            Dim w As UInteger
-            Dim _possible_to_retain_levels As Boolean = _compute_ways_per_level(_former_number_of_levels, w)
-            If _possible_to_retain_levels Then
-                _ways_per_level = w
-                'Special case to be taken into account number of levels may be zero.
-                Return True
-            Else
-                Return False
-            End If
-        End Function
-
-        ''' <summary>
-        ''' Returns 3 for a WaysContainer and 1 for any other container.
-        ''' </summary>
-        Protected Function _determine_number_from_circuits_container() As UInteger
-            If TypeOf Atoms Is WaysContainer(Of CircuitOM) Then
-                Return 3
-            Else
-                Return 1
-            End If
-        End Function
-
-        ''' <summary>
         ''' Snapshots the top graphic and every lower level before levels are added or removed. The
         ''' snapshots are NonSerialized and exist only for the duration of _resize_graphic. Each
         ''' list entry must be non-Nothing, because Clone is called on it.
@@ -1906,122 +1323,16 @@ Namespace Layouts
             Next
         End Sub
 
-        Protected Sub _clear_former_graphics()
-            _former_uppermost_graphic = Nothing
-            _former_graphics_lower_levels = Nothing
-        End Sub
-
 #End Region
 
 #Region " Computation of trailing ways "
 
-        ''' <summary>
-        ''' length is in modules and is divided by _number() into ways. The Double quotient is
-        ''' assigned to UInteger, which rounds to the nearest value, so 8/3 gives 3. Example with
-        ''' _number 1: length 14, 2 lower levels and 6 ways per level give 14 Mod 3 = 2, so there
-        ''' are trailing ways, and 14 - 2*6 = 2 of them go to the last level.
-        ''' </summary>
-        Protected Function _compute_trailing_ways(ByVal length As UInteger, ByRef _trailing_ways As UInteger) As Boolean
-            Dim _number_of_modules As UInteger = length / _number()
-            Dim _levels_needed As UInteger = _number_of_levels + 1
-            ' The test is whether the way count divides by the total level count. When it returns
-            ' False, _trailing_ways is left as the caller passed it.
-            Dim _trailing_ways_computed As Boolean = (_number_of_modules Mod _levels_needed) <> 0
-
-            If _trailing_ways_computed Then
-                ' UInteger subtraction: this throws OverflowException if _number_of_levels *
-                ' _ways_per_level exceeds the way count.
-                _trailing_ways = _number_of_modules - (_number_of_levels * _ways_per_level)
-            End If
-
-            Return _trailing_ways_computed
-
-        End Function
 #End Region
 
 #End Region
 
 #Region " Resize Option for Undo/Redo System "
 
-        ''----------------------------------------------------------------------------
-        ''<summary>Routine supports resize option. This routine occurs before the standard
-        '' resize routines within MiviTro.</summary>
-        ''<param name="length">Desired length of leveled feeder given in number of modules</param>
-        ''<remarks>Before calling this function length should be posotive. It may be set to zero
-        ''when the destroyer option is called.</remarks>
-        ''------------------------------------------------------------------------------
-        Protected Overrides Sub _resize_graphic(ByVal length As UInteger)
-
-            _check_undo()
-
-            '1. Reset the number of levels if necessary
-            If Not _possible_to_retain_number_of_levels(length, _number_of_levels, _ways_per_level) Then
-                ' The current level count cannot be kept for this length. The root container
-                ' decides whether a default DIN rail level count applies; otherwise the rail falls
-                ' back to a single level (0 stored).
-                Dim _default_number_of_levels As UInteger
-                Dim _bring_up_needed As Boolean = _obtain_root_container()._bring_up_din_rail_levels(Me, _default_number_of_levels, True)
-
-                'Defining former number of levels
-                _former_number_of_levels = _number_of_levels
-                ' Records the count before this change and clears the invalid flag.
-                ' _prepare_distribution_circuits_for_change_to_number_of_levels then tethers or
-                ' untethers on the next _standard_regrow_post_op_two.
-                _former_number_of_levels_invalid = False
-                If _bring_up_needed Then
-                    _number_of_levels = _default_number_of_levels - 1
-                Else
-                    _number_of_levels = 0
-                End If
-                ' The Boolean result is not checked. When no split is found, _ways_per_level keeps
-                ' the value it had before.
-                _compute_ways_per_level(_number_of_levels, _ways_per_level)
-            End If
-
-
-            'Compute the modules for individual feeders
-            Dim _modules_per_level As UInteger = _ways_per_level
-            Dim _number_value As UInteger = _number()
-            _modules_per_level *= _number_value
-
-            'Compute trailing modules if they are needed
-            Dim _trailing_modules_needed As UInteger
-            Dim _trailing_ways_needed As Boolean = _compute_trailing_ways(length, _trailing_modules_needed)
-            ' Compares trailing ways with ways per level. This is the same test used by
-            ' _prepare_levels_for_regrow and _resize_levels_for_regrow, so the three agree on
-            ' whether the last level is short.
-            Dim _trailing_level_condition As Boolean = _trailing_modules_needed < _ways_per_level
-
-            Dim _trailing_modules As UInteger = _trailing_modules_needed * _number_value
-
-            'Store Former Graphics
-            _store_former_graphics()
-
-            'Prepare the levels for regrow ie add new levels or delete unnecessary levels
-            'Fill in the proper module numbers and ways per level for sub elements (lower levels + extensions)
-            _prepare_levels_for_regrow(_number_of_levels, _trailing_ways_needed, _trailing_modules)
-            ' Runs after _prepare_levels_for_regrow has added or removed levels. Device transfer
-            ' comes after this step, because _index_and_level_correction_for_resize reads the new
-            ' way counts of each level.
-            _resize_levels_for_regrow(_trailing_ways_needed, _trailing_modules)
-
-            'Transfer the devices properly
-            _transfer_leveled_devices_for_regrow()
-
-            ' The snapshots are needed only by the transfer step above. They are released here so
-            ' no clone outlives the resize.
-            _clear_former_graphics()
-
-            'Resize the groups and feeders associatted to this guy
-            If _trailing_ways_needed AndAlso Not _trailing_level_condition Then
-                ' Trailing ways that are not fewer than _ways_per_level size the top graphic to
-                ' the trailing count. This matches the top sizing in _resize_levels_for_regrow.
-                MyBase._resize_graphic(_trailing_modules)
-            Else
-                MyBase._resize_graphic(_modules_per_level)
-            End If
-
-        End Sub
 
 #End Region
 
@@ -2073,49 +1384,6 @@ Namespace Layouts
         End Sub
 
         '----------------------------------------------------------------------------
-        '<summary>Default behavior is to obtain final circuits and return this object</summary>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Overridable Function _obtain_circuits_for_level_internal(ByVal _level As Integer, ByVal _downstream As Boolean) As List(Of CircuitOM)
-
-            ' _positions is indexed by global way and must have at least the level's upper bound
-            ' in entries.
-            _obtain_circuits_for_level_internal = New List(Of CircuitOM)
-
-            Dim _modules_per_level As UInteger = _compute_modules_per_level()
-
-            'Nothing is returned for non-rails/busses/leveled conductors
-            'Below code is for projects with levels
-            Dim _positions As List(Of PositionInformation) = _position_information(False)
-
-            'Find List of Final Circuits or switchboard
-            Dim _atom As CircuitOM
-            Dim _pos_info As PositionInformation
-            Dim _lower_bound, _upper_bound As Integer
-            _determine_bounds_from_level(_level, _lower_bound, _upper_bound)
-            'Restricted to the level range
-            For _j As Integer = _lower_bound To _upper_bound - 1
-                _pos_info = _positions(_j)
-                _atom = _pos_info._circuit
-                If _atom IsNot Nothing Then
-                    'Here also include the extension circuits
-                    If Helper._is_extension(_atom) Then
-                        ' Extension boards contribute their served circuits only when _downstream
-                        ' is True. They never contribute themselves.
-                        If (_downstream) Then
-                            _obtain_circuits_for_level_internal.AddRange(DirectCast(_atom, ExtendableOM)._obtain_atoms_extended)
-                        End If
-                    ElseIf TypeOf _atom Is GroupOM Then
-                        ' Groups are left out, as in _obtain_atoms_extended_by_level_internal.
-                        Continue For
-                    Else
-                        _obtain_circuits_for_level_internal.Add(_atom)
-                    End If
-                End If
-            Next
-        End Function
-
-        '----------------------------------------------------------------------------
         '<summary>Default behavior is to obtain extension circuits and return this object</summary>
         '<remarks></remarks>
         '------------------------------------------------------------------------------
@@ -2150,16 +1418,6 @@ Namespace Layouts
         End Function
 
         '----------------------------------------------------------------------------
-        '<summary>Obtains extensions in the uppermost level. This is important for layout
-        ' purposes.</summary>
-        '<returns>A List of objects</returns>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Overridable Function _obtain_uppermost_extensions() As List(Of CircuitOM)
-            Return _obtain_extensions_for_level_internal(-1)
-        End Function
-
-        '----------------------------------------------------------------------------
         '<summary>Obtains extensions of a given level. This is important for layout
         ' purposes.</summary>
         '<returns>A List of objects</returns>
@@ -2191,46 +1449,6 @@ Namespace Layouts
         End Function
 
         '----------------------------------------------------------------------------
-        '<summary>Condition for inclusion of a final circuit into the box for the uppermost level
-        ' while the layout routine is running.</summary>
-        '<returns>True if and only if included</returns>
-        '<param name="_circuit">Final circuit object to be verified.</param> 
-        '<remarks>This must be a function of the circuit</remarks>
-        '------------------------------------------------------------------------------
-        Protected Function _condition_to_include_final_circuit_to_box_at_levels(ByVal _circuit As CircuitOM)
-            ' A forced display always counts. Otherwise a circuit counts only outside compacted
-            ' mode and when it is not a spare.
-            Return _circuit._forced_display OrElse ((Not CompactedMode) AndAlso Not Helper._is_spare(_circuit.TreeNode))
-        End Function
-
-        '----------------------------------------------------------------------------
-        '<summary>Default behavior is to obtain box for current object</summary>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Protected Overridable Function _obtain_uppermost_box(ByRef _uppermost_circuits As List(Of CircuitOM)) As Box
-            Dim out As New Box
-
-            'Obtains final circuits left and right so that all are accounted for
-            Dim _left_circuits As List(Of CircuitOM) = _obtain_uppermost_circuits()
-            ' The box includes circuits served through extension boards, but the list handed back
-            ' does not.
-            _uppermost_circuits = _obtain_uppermost_circuits(False)
-            For Each _final_circuit As CircuitOM In _left_circuits
-                If _condition_to_include_final_circuit_to_box_at_levels(_final_circuit) Then
-                    out.AddBox(_final_circuit.BoundingBox)
-                End If
-            Next
-
-            'Adds underlying box (for latest information on lower levels)
-            _source.Internal.Update()
-            ' The feeder is updated first so that its box reflects the latest geometry.
-            out.AddBox(_source.Internal._BigBoxQ(VDFTypes.FeederSide.One))
-            Return out
-
-
-        End Function
-
-        '----------------------------------------------------------------------------
         '<summary>Obtains box for a given level. This is important for layout purpose</summary>
         '<returns>Box to be returned</returns>
         '<remarks></remarks>
@@ -2254,46 +1472,6 @@ Namespace Layouts
 
             Return out
         End Function
-
-        '----------------------------------------------------------------------------
-        '<summary>Updates the graphics associated to the lower levels</summary>
-        '<remarks>It is important for levels to be updated before calling click arrow top</remarks>
-        '------------------------------------------------------------------------------
-        Public Overridable Sub _update_graphics()
-            Dim _group As RootContainer = _obtain_root_container()
-            ' Nothing is updated without a root container, while the root container suppresses
-            ' events, or when there are no lower levels.
-            If (_group IsNot Nothing) AndAlso Not _group._no_events Then
-                If NumberOfLevels > 0 Then
-                    For Each _level As VDFTypes.LowerLeveledFeeder In _lower_levels
-                        _level.Update()
-                    Next
-                End If
-            End If
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Updates the graphics for lower levels by calling the alternate update
-        'procedure for these guys. This provides the maximum amount of efficiency as well as accuracy
-        'for undo/redo routines.</summary>
-        '<remarks>The box for final circuit layout comes from the _lower_level list and is used
-        ' for drawing horizontal lines. This box is updated by lower levels to determine the best
-        ' layout for final circuits to the lower level. The graphics for the overall feeder are
-        ' not updated accordingly for this method.</remarks>
-        '------------------------------------------------------------------------------
-        Public Overridable Sub _alt_update_graphics()
-
-            Dim _group As RootContainer = _obtain_root_container()
-            If (_group IsNot Nothing) AndAlso Not _group._no_events Then
-                If NumberOfLevels > 0 Then
-                    For Each _level As VDFTypes.LowerLeveledFeeder In _lower_levels
-                        ' Uses _do_update rather than Update. Only the lower levels are refreshed,
-                        ' not the top feeder.
-                        _level._do_update()
-                    Next
-                End If
-            End If
-        End Sub
 
         '----------------------------------------------------------------------------
         '<summary>Layout for a single lower level</summary>
@@ -2355,116 +1533,10 @@ Namespace Layouts
             Next
         End Sub
 
-        '----------------------------------------------------------------------------
-        '<summary>Layout for all levels starting from a given level</summary>
-        '<param name="_beginning_level">Beginning level</param>
-        '<remarks>This routine is called after the layout of any kind of operation has taken place
-        ' (including the initial layout routine).</remarks>
-        '------------------------------------------------------------------------------
-        Protected Overridable Sub _reposition_lower_levels(ByVal _beginning_level As UInteger)
-            ' Repositions levels _beginning_level+1 onward, each against the level directly above
-            ' it. The level _beginning_level itself does not move. Levels are taken top to bottom,
-            ' so each serving box already reflects the move just made.
-            _check_undo()
-            Dim _final_circuits As List(Of CircuitOM)
-            Dim _circuits_for_lower_level As List(Of CircuitOM)
-            Dim _lower_level As VDFTypes.LowerLeveledFeeder
-            Dim _serving_layout_box, _receiving_layout_box As Box
-            For i1 As UInteger = _beginning_level + 1 To _lower_levels.Count - 1
-                Dim i As UInteger = i1 - 1
-                _lower_level = _lower_levels(i1)
-                _serving_layout_box = _obtain_box_for_level(i, _final_circuits)
-                ' This second call overwrites _final_circuits. The circuits moved are therefore
-                ' those of the receiving level, not the serving one.
-                _receiving_layout_box = _obtain_box_for_level(i1, _final_circuits)
-                _circuits_for_lower_level = _obtain_extensions_for_level(i1)
-                _reposition_lower_levels_internal(_lower_level, _serving_layout_box, _receiving_layout_box, _final_circuits, _circuits_for_lower_level)
-            Next
-        End Sub
-
-        '----------------------------------------------------------------------------
-        '<summary>Layout for all levels</summary>
-        '<remarks>This routine is called after the layout of any kind of operation has taken place
-        ' (including the initial layout routine).</remarks>
-        '------------------------------------------------------------------------------
-        Protected Overridable Sub _reposition_lower_levels()
-            ' Needs at least one lower level, because _lower_levels(0) throws otherwise. Every
-            ' caller in this class first checks that _number_of_levels is greater than 0.
-            _check_undo()
-            Dim _final_circuits As List(Of CircuitOM)
-            Dim _circuits_for_lower_level As List(Of CircuitOM)
-            Dim _lower_level As VDFTypes.LowerLeveledFeeder = _lower_levels(0)
-            ' Level 0 is placed against the top feeder's box, then all levels below follow in
-            ' order.
-            Dim _serving_layout_box As Box = _obtain_uppermost_box(_final_circuits)
-            Dim _receiving_layout_box As Box = _obtain_box_for_level(0, _final_circuits)
-            _circuits_for_lower_level = _obtain_extensions_for_level(0)
-            _reposition_lower_levels_internal(_lower_level, _serving_layout_box, _receiving_layout_box, _final_circuits, _circuits_for_lower_level)
-            _reposition_lower_levels(0)
-        End Sub
-
 #End Region
 
 #Region " Distribution Circuit Handling "
 
-        ''' <summary>
-        ''' Only non-extension layouts on this rail's layer count. Switchboards whose central
-        ''' switchboard has a leveled supply are excluded.
-        ''' </summary>
-        Protected Function _has_downstream_distribution_circuit_with_same_layer() As Boolean
-            'Find the downstream distribution circuit
-            Dim _layoutom As LayoutOM
-            For Each _pos_info As PositionInformation In _position_information(False)
-                _layoutom = TryCast(_pos_info._circuit, LayoutOM)
-                If _layoutom IsNot Nothing AndAlso Not _layoutom._acting_extension Then
-                    If _layoutom.Layer Is Layer Then
-                        Dim _sboard As SwitchBoardOM = TryCast(_layoutom, SwitchBoardOM)
-                        If _sboard Is Nothing OrElse Not _sboard._obtain_central_switchboard._has_leveled_supply Then
-                            Return True
-                        End If
-                    End If
-                End If
-            Next
-            Return False
-        End Function
-
-        '----------------------------------------------------------------------------
-        '<summary>Special routine created for converting feeders to rail</summary>
-        '<remarks>A convert function is needed for setting feeders to rail or busses to rails or rails/busses to leveled_rails
-        ' For feeders this routine does very little. This will be implemented in inherited version. The inherited version first calls this
-        ' then untethers distribution circuits</remarks>
-        '------------------------------------------------------------------------------
-        Protected Overridable Sub _possibly_tether_distribution_circuits()
-
-            _check_undo()
-
-            ' A forced tether skips the question, as required by presentation mode.
-            If _force_tether Then
-                _tether_distribution_circuits()
-            Else
-                If _has_downstream_distribution_circuit_with_same_layer() Then
-                    ' The dialog is modal and is shown only when a matching distribution circuit
-                    ' exists. Answering No leaves the circuits untethered.
-                    Dim answer As DialogResult = MessageBox.Show("Would you like to tether the downstream distribution circuits?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
-                    If answer = DialogResult.No Then
-                        Exit Sub
-                    Else
-                        _tether_distribution_circuits()
-                    End If
-                End If
-            End If
-
-        End Sub
-
-        Public Overrides Sub _put_into_presentation_mode()
-            ' Presentation mode collapses the rail to a single level before the base runs. The
-            ' forced tether keeps this from prompting.
-            If _number_of_levels <> 0 Then
-                _force_tether = True
-                _set_number_of_levels(1)
-            End If
-            MyBase._put_into_presentation_mode()
-        End Sub
 
         '----------------------------------------------------------------------------
         '<summary>This routine places a distribution circuit</summary>
@@ -2480,7 +1552,7 @@ Namespace Layouts
                                                       ByVal _side As VDFTypes.FeederSide,
                                                   ByVal _way As gPoint,
                                                   ByVal _terminal As gPoint,
-                                                  ByVal _group As CircuitOM) Implements LeveledOM._place_distribution_circuit_internal
+                                                  ByVal _group As CircuitOM) Implements LeveledOM._place_distribution_circuit_internal, Primitives.LeveledOM._place_distribution_circuit_internal
 
             _check_undo()
 
@@ -2595,21 +1667,6 @@ Namespace Layouts
 
         End Sub
 
-        Protected Overrides Sub _standard_regrow_post_op_two()
-            _check_undo()
-            ' Tethering or untethering for a changed level count happens before the base post-op.
-            _prepare_distribution_circuits_for_change_to_number_of_levels()
-            MyBase._standard_regrow_post_op_two()
-        End Sub
-
-        Protected Overrides Sub _prepare_for_recreation()
-            _check_undo()
-            ' Recreation always starts from a single level.
-            If _number_of_levels <> 0 Then
-                _set_number_of_levels(1)
-            End If
-        End Sub
-
         Protected Overrides Sub _added_post_op_finally(ByVal node As ElectricalOMCommon.Tree.TreeNode)
 
             ' Pasted copies are left as they come. _check_for_treatment_following_paste deals with
@@ -2649,16 +1706,6 @@ Namespace Layouts
 
 #Region " Properties For Serialization "
 
-        '----------------------------------------------------------------------------
-        '<summary> Property for number of levels</summary>
-        '<returns>Number of levels</returns>
-        '<remarks></remarks>
-        '------------------------------------------------------------------------------
-        Public ReadOnly Property NumberOfLevels() As UInteger Implements LeveledOM.NumberOfLevels
-            Get
-                Return _number_of_levels
-            End Get
-        End Property
 
         '----------------------------------------------------------------------------
         '<summary>Property for lower levels</summary>
@@ -2677,53 +1724,19 @@ Namespace Layouts
 
 #Region " Functions to Untether "
 
-        '----------------------------------------------------------------------------
-        '<summary>This routine uses information from the input _group to place a circuit
-        'It is assumed that the circuit has been attached before this step is called.</summary>
-        '<param name="_group">The object or group being added to the container</param>
-        '<remarks>Overwrite this function for all uses </remarks>
-        '------------------------------------------------------------------------------
-        Protected Overrides Sub _post_untether_op(ByVal _group As LayoutOM, ByVal _index As Integer)
-            'Implements Untether Capability Here
-            If _group.Layer Is Layer Then
-                ' Only groups on this rail's layer are placed.
-                _place_distribution_circuit(_group, _index)
-            End If
-
-        End Sub
 
 #End Region
 
 #Region " Additional Preparation Routines "
-        ''' <summary>
-        ''' Lower levels are prepared after the base preparation.
-        ''' </summary>
-        Protected Overrides Sub _do_the_preparations()
-            MyBase._do_the_preparations()
-            For Each _feeder As VDFTypes.LowerLeveledFeeder In _lower_levels
-                _feeder._preparations()
-            Next
-        End Sub
 #End Region
 
 #Region " Additional Remove Figures "
 
-        Protected Overrides Sub _remove_figures()
-            MyBase._remove_figures()
-            _remove_levels_to_document()
-        End Sub
 
 #End Region
 
 #Region " _condition_to_not_add_group_boxes_to_bounding_box "
 
-        ''' <summary>
-        ''' With lower levels, group boxes stay out of the bounding box. The levels add their own
-        ''' boxes in _additional_update.
-        ''' </summary>
-        Protected Overrides Function _condition_to_not_add_group_boxes_to_bounding_box() As Boolean
-            Return NumberOfLevels > 0
-        End Function
 
 #End Region
 
@@ -2741,25 +1754,6 @@ Namespace Layouts
 
 #Region " Handle Pull Procedures "
 
-        ''' <summary>
-        ''' The base push of devices applies only without lower levels. With levels the override
-        ''' below repositions the levels instead.
-        ''' </summary>
-        Protected Overrides Sub _post_db_description_change()
-            'In each case when this is not a DIN level rail we put all the devices
-            'above this one to be pushed down
-            If NumberOfLevels <= 0 Then MyBase._post_db_description_change()
-        End Sub
-
-        Protected Overrides Sub _post_db_cable_change()
-            If NumberOfLevels <= 0 Then MyBase._post_db_cable_change()
-        End Sub
-
-        Protected Overrides Sub _post_update_spare_label()
-            'In each case when this is not a DIN level rail we put all the devices
-            'below this one to be pushed down
-            If NumberOfLevels <= 0 Then MyBase._post_update_spare_label()
-        End Sub
 
         Public Overrides Sub _db_description_change(ByVal _db As CircuitOM)
             MyBase._db_description_change(_db)
@@ -2852,7 +1846,7 @@ Namespace Layouts
         ''' or _mirror writes it. A rail made by the copy constructors starts at -1 even when the
         ''' rail it came from had recorded a count.
         ''' </summary>
-        Public Sub _check_for_treatment_following_paste()
+        Public Sub _check_for_treatment_following_paste() Implements Primitives.LeveledOM._check_for_treatment_following_paste
             'Not checking for cloning condition should keep leveledrail clones consistent.
 
             If _former_number_of_levels <> -1 Then Return
@@ -2892,14 +1886,6 @@ Namespace Layouts
         End Sub
 #End Region
 
-        Public Overrides Sub RemovePlaceHolders()
-            ' NoRegrow stays True only if no graphic removed a placeholder. VB's And evaluates
-            ' both sides, so every level is still processed after NoRegrow has become False.
-            NoRegrow = NoRegrow And Not Internal._remove_placeholders
-            For Each _lvl As VDFTypes.LowerLeveledFeeder In _lower_levels
-                NoRegrow = NoRegrow And Not _lvl._remove_placeholders
-            Next
-        End Sub
 
     End Class
 

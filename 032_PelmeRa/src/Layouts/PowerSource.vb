@@ -7,7 +7,7 @@ Namespace Layouts
 ''' side, go to the feeder rather than the base layout.
 ''' </summary>
 <Serializable>
-Public Class PowerSource(Of GraphicKind As {VDFTypes.BaseShape, Primitives.Manager, New}, ContainerType As {Groups.BasicContainer(Of Primitives.CircuitOM), New})
+Partial Public Class PowerSource(Of GraphicKind As {VDFTypes.BaseShape, Primitives.Manager, New}, ContainerType As {Groups.BasicContainer(Of Primitives.CircuitOM), New})
     Inherits SourceToGroup(Of Elements.BasicFeeder(Of GraphicKind, VDFTypes.PolyLine), ContainerType)
 
     '************************************* Costructors *************************************************
@@ -54,12 +54,6 @@ Public Class PowerSource(Of GraphicKind As {VDFTypes.BaseShape, Primitives.Manag
             MyBase.Document = value
         End Set
     End Property
-    '************************************ Public methods ***********************************************
-    Protected Overrides Sub _ways_repositioned(_r As Algo.Relative, who As VDFTypes.LinearArrangement, feeder As Primitives.DeviceManager, idx As UInteger, Optional _index_offset As UInteger = 0, Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-        ' Repositioning ways only resets the external-device connections of the feeder at idx on
-        ' the given side.
-        feeder._reset_connections_external_devices(idx, side)
-    End Sub
     '-----------------------------------------------------------------------------------------------------
 
     Public Overrides ReadOnly Property Supply As Primitives.CircuitOM
@@ -68,24 +62,6 @@ Public Class PowerSource(Of GraphicKind As {VDFTypes.BaseShape, Primitives.Manag
             Return Me
         End Get
     End Property
-    '-----------------------------------------------------------------------------------------------------
-    Public Function IsHVSide(_grip_selection() As Object)
-
-        ' AndAlso short-circuits, so arrays shorter than five entries, or a non-FeederSide in slot
-        ' 3, give False before the comparison runs.
-        Return _grip_selection.Length >= 5 AndAlso TypeOf (_grip_selection(3)) Is VDFTypes.FeederSide AndAlso _grip_selection(3) = VDFTypes.FeederSide.Two
-    End Function
-    '-----------------------------------------------------------------------------------------------------
-    Public Overrides Sub ChangeExternalDeviceLabelOrientationAt(_grip_selection() As Object)
-        If Me.IsHVSide(_grip_selection) Then
-            ' Undo is checked only on this branch; the other branch leaves it to the base method.
-            _check_undo()
-            Me.Source.ChangeExternalDeviceLabelOrientationAt(_grip_selection(1), _grip_selection(2), VDFTypes.FeederSide.Two)
-        Else
-            MyBase.ChangeExternalDeviceLabelOrientationAt(_grip_selection(1), _grip_selection(2))
-        End If
-
-    End Sub
     '-----------------------------------------------------------------------------------------------------
     Public Overrides Function ExternalDeviceLabelLocation(_grip_selection() As Object) As Object
 

@@ -1,33 +1,12 @@
 Namespace Layouts
-    <Serializable()> _
-    Public Class SingleSource
+    Partial Public Class SingleSource
         Inherits PowerSource(Of VDFTypes.PowerSource, Groups.Container(Of Primitives.CircuitOM))
 
         Implements Primitives.SingleSourceOM
 
-
-        Public Property _switch_board As Primitives.SwitchBoardOM
-
-        ''' <summary>
-        ''' Length of the side-B conductor extension, which is also the offset of the external
-        ''' connection.
-        ''' </summary>
-        Private _minimum_extension_supply_side_b As Double = 0.0001
-        Private _bridge_extent_side_b As Double = 0.0001
-
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
             info.AddValue("_switch_board", Me._switch_board)
-        End Sub
-
-        Public Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
-            MyBase.New(info, context)
-            ' The key must match the one written in GetObjectData. The stored value is read back
-            ' as Object and converted implicitly to SwitchBoardOM on assignment.
-            Me._switch_board = info.GetValue("_switch_board", GetType(Object))
-        End Sub
-        Public Sub New()
-            MyBase.New()
         End Sub
 
         Public Sub New(ByVal kind As String)
@@ -39,23 +18,14 @@ Namespace Layouts
         Public Sub New(ByVal cp As SingleSource)
             MyBase.New(cp)
         End Sub
-        Public Sub New(ByVal cp As SingleSource, ByVal _initialization_method As Elements.InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-            ' Only undo copies keep the switchboard link and receiving_layout. Every other
-            ' initialization method leaves them as Nothing and False.
-            If _initialization_method = Elements.InitializationMethod.ForUndo Then
-                Me._switch_board = cp._switch_board
-                Me._receiving_layout = cp._receiving_layout
-            End If
-        End Sub
-        Public Overloads Overrides Sub _notify_vdgroups()
+        Public Overloads Overrides Sub _notify_vdgroups() Implements Primitives.CircuitOM._notify_vdgroups
             If Me._switch_board IsNot Nothing Then
                 Me._update_shape_to_vdgroup()
             Else
                 Me._update_shape_to_vdgroup_internal(Me)
             End If
         End Sub
-        Public Overloads Overrides Sub _update_shape_to_vdgroup(ByVal _circuit As Primitives.CircuitOM)
+        Public Overloads Overrides Sub _update_shape_to_vdgroup(ByVal _circuit As Primitives.CircuitOM) Implements Primitives.GroupOM._update_shape_to_vdgroup
             ' This reads __switch_board, a separate member from _switch_board, which is tested in
             ' _notify_vdgroups.
             If Me.__switch_board IsNot Nothing Then
@@ -69,37 +39,17 @@ Namespace Layouts
             Me.__switch_board = _copy_command.__switch_board
             Me._receiving_layout = _copy_command._receiving_layout
         End Sub
-        Public Overrides Sub _presentation_mode_mirror_post_op(ByVal _original As Primitives.CircuitOM)
+        Public Overrides Sub _presentation_mode_mirror_post_op(ByVal _original As Primitives.CircuitOM) Implements Primitives.ComparableBaseOM._presentation_mode_mirror_post_op
             MyBase._presentation_mode_mirror_post_op(_original)
             ' After a presentation mirror, the link is replaced by the repaired circuit.
             Me.__switch_board = Me._repaired_circuit(Me.__switch_board)
         End Sub
-
-        Dim _receiving_layout As Boolean
         Public Property receiving_layout() As Boolean Implements Primitives.SingleSourceOM.receiving_layout
             Get
                 Return Me._receiving_layout
             End Get
             Set(ByVal value As Boolean)
                 Me._receiving_layout = value
-            End Set
-        End Property
-
-        Public Property switch_board() As Object Implements Primitives.SingleSourceOM.switch_board
-            Get
-                ' With a link, the getter returns the active switchboard rather than the stored
-                ' one. Without a link, it returns the first atom.
-                If Me._switch_board IsNot Nothing Then
-                    Return Me._switch_board.ActiveSwitchboard
-                Else
-                    Return Me.Atoms(0)
-                End If
-            End Get
-            Set(ByVal value As Object)
-                ' Undo is recorded before the link is replaced, so undo sees the previous
-                ' switchboard.
-                Me._check_undo()
-                Me._switch_board = value
             End Set
         End Property
         Default Public Overrides Property Origin(Optional ByVal _cond As Boolean = False) As MiviTro.Geometry.gPoint
@@ -177,39 +127,6 @@ Namespace Layouts
                 MyBase.InstallExternalDeviceAt(device, _grip_selection)
             End If
         End Sub
-        Public Overrides Sub RemoveDeviceAt(ByVal _grip_selection() As Object)
-            If _grip_selection.Length >= 4 AndAlso TypeOf _grip_selection(3) Is VDFTypes.FeederSide Then
-                MyBase.RemoveDeviceAt(_grip_selection(1), _grip_selection(2), _grip_selection(3), VDFTypes.FeederSide.One)
-            Else
-                MyBase.RemoveDeviceAt(_grip_selection)
-            End If
-        End Sub
-        Public Overrides Sub RemoveExternalDeviceAt(ByVal _grip_selection() As Object)
-            If _grip_selection.Length >= 4 AndAlso TypeOf _grip_selection(3) Is VDFTypes.FeederSide Then
-                MyBase.RemoveExternalDeviceAt(_grip_selection(1), _grip_selection(2), _grip_selection(3), 0)
-            Else
-                MyBase.RemoveExternalDeviceAt(_grip_selection)
-            End If
-        End Sub
-
-        ''' <summary>
-        ''' The steps run in order. Connections are reset, then way 0's connection point is copied
-        ''' and the old extensions are removed. A 0.0001 extension is installed and the external
-        ''' connection is raised by that same length, for example (2,3) to (2,3.0001). Finally, a
-        ''' top-oriented bridge is installed at way 0.
-        ''' </summary>
-        Protected Sub _prepare_devices_side_b()
-            Me.Internal._reset_connections_suppress_event(0, VDFTypes.FeederSide.Two)
-            Dim _connection_point As MiviTro.Geometry.gPoint = New MiviTro.Geometry.gPoint(Me.Internal._devices_b._connections(0))
-            Me.Internal._remove_conductor_extensions(0, VDFTypes.FeederSide.Two)
-            Dim cext As VDFTypes.ConductorExtension = New VDFTypes.ConductorExtension(Me._minimum_extension_supply_side_b)
-            Me.Internal.install_conductor_extension(cext, 0, VDFTypes.FeederSide.Two)
-            Me.Internal._remove_bridge(0, VDFTypes.FeederSide.Two)
-            Me.Internal._external_device_connection(0, New MiviTro.Geometry.gPoint(_connection_point.x, _connection_point.y + Me._minimum_extension_supply_side_b), VDFTypes.FeederSide.Two)
-            Dim bdrg As VDFTypes.Bridge = New VDFTypes.Bridge(Me._bridge_extent_side_b)
-            bdrg._layout_dependents_figure(Algo._top)
-            Me.Internal._install_external_device_at(bdrg, 0, 0, VDFTypes.FeederSide.Two)
-        End Sub
 
         Public Overrides Sub _Regrow()
             Me.Internal._draw_ways()
@@ -217,38 +134,6 @@ Namespace Layouts
             Dim index As UInteger
             Me.Internal._reset_connections(index)
             Me._prepare_devices_side_b()
-        End Sub
-
-        ''' <summary>
-        ''' This override does nothing, so no device labels are recreated for this element.
-        ''' </summary>
-        Public Overrides Sub _recreate_db_labels()
-
-        End Sub
-        Public Overrides Sub _SendForLayout(ByVal where As Primitives.CircuitOM)
-            Dim root_container As Layouts.RootContainer = Me._obtain_root_container()
-            If root_container IsNot Nothing Then
-                ' Both conditions are always evaluated. Only LayoutOM targets are sent for layout.
-                If Not Me._no_layout And Not root_container.NoLayout Then
-                    Dim layo As Primitives.LayoutOM = TryCast(where, Primitives.LayoutOM)
-                    If layo IsNot Nothing Then
-                        _LayoutService(where, True)
-                    End If
-
-                End If
-            End If
-        End Sub
-        Public Overrides Sub _SendForLayout(ByVal where As Primitives.CircuitOM, ByVal index As UInteger)
-            Dim root_container As Layouts.RootContainer = Me._obtain_root_container()
-            If root_container IsNot Nothing Then
-                If Not Me._no_layout And Not Me._obtain_root_container.NoLayout Then
-                    Dim layo As Primitives.LayoutOM = TryCast(where, Primitives.LayoutOM)
-                    If layo IsNot Nothing Then
-                        _LayoutService(where, index, True)
-                    End If
-
-                End If
-            End If
         End Sub
         ''' <summary>
         ''' The circuit argument is ignored, and the whole source is laid out again.
@@ -259,74 +144,6 @@ Namespace Layouts
         Public Overrides Sub LayoutDistributionCircuit(ByVal circuit As Primitives.CircuitOM, ByVal index As UInteger)
             Me.Layout(True)
         End Sub
-        ''' <summary>
-        ''' This always works on the active switchboard, never on the one passed. Supplies are
-        ''' replaced first. Manual mode only redraws the conductor. Automatic mode requests layout
-        ''' unless this element is the switchboard's layout manager.
-        ''' </summary>
-        Protected Function _handle_switchboard(ByVal _switchboard As Primitives.SwitchBoardOM)
-            If _switchboard IsNot Nothing Then
-                _switchboard = _switchboard.ActiveSwitchboard
-                _switchboard._replace_supplies(True)
-                If _switchboard.IsManualMode Then
-                    _switchboard.RaiseDrawConductor()
-                Else
-                    If _switchboard.LayoutManager IsNot Me Then
-                        _switchboard.RaiseNeedLayout()
-                    End If
-                End If
-            End If
-        End Function
-        Public Overrides Sub Layout(Optional ByVal _final_circuits As Boolean = True)
-            If Me.Atoms(0) IsNot Nothing Then
-                Dim tttt As Primitives.SwitchBoardOM = TryCast(Me.Atoms(0), Primitives.SwitchBoardOM)
-                If tttt Is Nothing Then
-                    ' The flag blocks Origin updates while _playout moves the circuit. It is
-                    ' cleared before conductors are drawn, so conductor drawing sees normal origin
-                    ' handling.
-                    Me._running_layout = True
-                    Dim internal_dev = Me.Internal
-                    Me._playout(Me.Atoms(0), internal_dev, internal_dev.BoundingBox, Me.pX, Me.pY)
-                    Me._running_layout = False
-                    Me._pdraw_conductor(Me.Atoms, Me.Internal, Me.Atoms(0))
-                Else
-                    _handle_switchboard(tttt)
-                End If
-            Else
-                ' With no atoms, only a linked switchboard is handled. With neither, Layout does
-                ' nothing.
-                If Me.__switch_board IsNot Nothing Then
-                    _handle_switchboard(Me.__switch_board)
-                End If
-            End If
-        End Sub
-        Protected Overrides Sub _playout(ByVal atom As Primitives.CircuitOM, ByVal _source As Object, ByVal groupbox As MiviTro.Geometry.Box, ByVal pX As Double, ByVal pY As Double)
-            ' The match is on the exact runtime type. A subclass of Left, Right, Bottom or Top, or
-            ' any other Relative, places nothing. Left and Right use the vertical arrangement, and
-            ' Bottom and Top use the horizontal one.
-            Select Case Me.T1.GetType()
-                Case GetType(Algo.Left)
-                    Algo._mgl(Of Algo.Left, Algo.Vertical)._LayoutPowerSource(atom, _source, groupbox, pX, pY)
-                Case GetType(Algo.Right)
-                    Algo._mgl(Of Algo.Right, Algo.Vertical)._LayoutPowerSource(atom, _source, groupbox, pX, pY)
-                Case GetType(Algo.Bottom)
-                    Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._LayoutPowerSource(atom, _source, groupbox, pX, pY)
-                Case GetType(Algo.Top)
-                    Algo._mgl(Of Algo.Top, Algo.Horizontal)._LayoutPowerSource(atom, _source, groupbox, pX, pY)
-            End Select
-        End Sub
-        Public Overrides Sub _HandleAdjustmentDistributionCircuits(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-            Layout()
-        End Sub
-        Public Overrides Sub _HandleAdjustment(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-            Layout()
-        End Sub
-        ''' <summary>
-        ''' No bridge is initialized on this element.
-        ''' </summary>
-        Protected Overrides Function _initialize_bridge() As Boolean
-            Return False
-        End Function
         Protected Overrides Sub _InitializeDevices(ByVal _circuit As Primitives.CircuitOM, ByVal _in_index As System.UInt32, ByVal _side As VDFTypes.FeederSide)
             Me._transfer_devices_from_node(_circuit)
             If _circuit.Devices IsNot Nothing Then
@@ -340,15 +157,6 @@ Namespace Layouts
             End If
         End Sub
         Public Overrides Sub DrawConductor(ByVal who As Primitives.CircuitOM)
-
-        End Sub
-        Protected Overrides Sub _recreate_tree_node_collection()
-
-        End Sub
-        Public Overrides Sub Collapse(ByVal index As UInteger)
-
-        End Sub
-        Public Overrides Sub Expand(ByVal index As UInteger)
 
         End Sub
         Public Overrides Sub Page(ByVal circuit As Primitives.CircuitOM, Optional ByVal force_layer As MiviTro.Professional.vdPrimaries.vdLayer = Nothing)
@@ -367,13 +175,7 @@ Namespace Layouts
         Public Overrides Sub DrawConductorGroupsAutoMode(ByVal who As Primitives.CircuitOM)
             Me.DrawConductorGroups(who)
         End Sub
-        ''' <summary>
-        ''' Normal initialization does not copy the switchboard link or receiving_layout.
-        ''' </summary>
-        Public Overrides Function clone_no_children() As Primitives.ExposedLayoutOM
-            Return New SingleSource(Me, Elements.InitializationMethod.Normal)
-        End Function
-        Public Overrides Function clone() As Primitives.ExposedOM
+        Public Overrides Function clone() As Primitives.ExposedOM Implements Primitives.ExposedOM.clone
             Return New SingleSource(Me)
         End Function
 
@@ -388,23 +190,6 @@ Namespace Layouts
             If sb Is Nothing OrElse Not sb.ChangingSupply Then
                 Me.switch_board = Nothing
             End If
-
-        End Sub
-        Public Overrides Sub Remove(ByVal where As Primitives.CircuitOM, Optional ByVal remove_devices As Boolean = True, Optional ByVal dispose As Boolean = True)
-            MyBase.Remove(where, remove_devices, dispose)
-            _check_to_remove_as_switch_board(where)
-        End Sub
-        Public Overrides Sub Remove(ByVal index As UInteger, Optional ByVal remove_devices As Boolean = True, Optional ByVal dispose As Boolean = True)
-            ' The atom is read before the base removal, because the index no longer refers to it
-            ' afterwards.
-            Dim atom As Primitives.CircuitOM = Me.Atoms(index)
-            MyBase.Remove(index, remove_devices, dispose)
-            _check_to_remove_as_switch_board(atom)
-        End Sub
-        Public Overrides Sub Cut(ByVal where As Primitives.CircuitOM, Optional ByVal remove_devices As Boolean = True)
-            ' remove_devices is not passed to the base Cut.
-            MyBase.Cut(where)
-            _check_to_remove_as_switch_board(where)
 
         End Sub
         Public Overrides Sub _reset_connections_from_phase(ByVal index As System.UInt32, ByVal phase As ElectricalOMCommon.Elements.Phase, ByVal side As VDFTypes.FeederSide)
@@ -498,82 +283,6 @@ Namespace Layouts
             _circuit.Phase = Me.Phase
             _apply_phase_labels(_circuit)
         End Sub
-
-        Protected Overridable Sub _NodeAddedSwitchBoard(ByVal node As ElectricalOMCommon.Tree.TreeNode)
-            With CObj(node)
-                Dim _displacement As MiviTro.Geometry.gPoint
-
-                Dim real_index As UInteger = Me._find_real_index_from_node_index(node, Me._source.TreeNode)
-                Dim _root As RootContainer = Me._obtain_root_container
-
-
-                Dim _circuit As Primitives.CircuitOM = TryCast(node.ExtendedTag, Primitives.CircuitOM)
-                If _circuit IsNot Nothing Then
-                    ' The origin is recorded before installation and subtracted after it. The
-                    ' switchboard is shifted by the difference: an origin moving from (10,0) to
-                    ' (12,0) gives (-2,0).
-                    _displacement = New MiviTro.Geometry.gPoint(Me.Origin(False))
-                    Me._apply_phase(_circuit, node)
-
-
-                    Dim myswitch As Primitives.SwitchBoardOM = _circuit
-                    ' Regrow is disabled and re-enabled only if it was not already off. This
-                    ' avoids a second Regrow and avoids re-enabling something the caller disabled.
-                    Dim noregrow As Boolean = myswitch.NoRegrow
-                    Dim guidddd As Guid
-                    If Not noregrow Then
-                        guidddd = myswitch.DisableRegrow()
-                    End If
-                    ' A copy is installed at position 0 without matching orientation or changing
-                    ' the tree selection.
-                    If Not Me.Copying Then
-                        Me._make_orientation_same(_circuit, False)
-
-
-
-                        myswitch.InstallPowerSupply(Me, Me._obtain_root_container, real_index)
-                        Me.TreeNode.TreeView.SelectedNode = Me.TreeNode
-                    Else
-                        myswitch.InstallPowerSupplyAt(Me, 0, Me._obtain_root_container, real_index)
-                    End If
-                    If Not noregrow Then
-                        myswitch.EnableRegrow(guidddd)
-                        myswitch.Regrow()
-                    End If
-
-                    _displacement -= Me.Origin(False)
-                    myswitch._origin_internal(_displacement)
-                    myswitch.Update()
-                Else
-
-                    _circuit = Me._create_switchboard_from_node(node)
-                    If TypeOf _circuit Is Primitives.ExtensionBoardOM Then
-                        CType(_circuit, Primitives.ExtensionBoardOM)._apply_fields_normal_layout()
-                    End If
-                    ' The node and the circuit are linked both ways before installation. A new
-                    ' switchboard takes the first free index for its phase instead of real_index.
-                    _circuit.TreeNode = node
-                    node.ExtendedTag = _circuit
-                    _circuit.Phase = Me.Phase
-
-                    Dim myswitch As Primitives.SwitchBoardOM = _circuit
-
-                    Dim guidddd As Guid = myswitch.DisableRegrow
-                    _displacement = New MiviTro.Geometry.gPoint(Me.Origin(False))
-                    Dim mytes As MiviTro.Professional.vdObjects.vdDocument = Me.Document
-                    myswitch.InstallPowerSupply(Me, Me._obtain_root_container, Me._first_available_index(_circuit.Phase))
-                    myswitch.Internal._general_label(CType(myswitch.TreeNode, ElectricalOMCommon.element).getDescriptionForSchematic())
-
-
-                    myswitch.EnableRegrow(guidddd)
-                    myswitch.Regrow()
-                    _displacement -= Me.Origin(False)
-                    myswitch._origin_internal(_displacement)
-                    myswitch.Update()
-                    Me.TreeNode.TreeView.SelectedNode = Me.TreeNode
-                End If
-            End With
-        End Sub
         Protected Overridable Sub _NodeAddedDistributionBoard(ByVal node As ElectricalOMCommon.Tree.TreeNode)
             With CObj(node)
                 Dim root As RootContainer = Me._obtain_root_container
@@ -617,59 +326,6 @@ Namespace Layouts
 
 
             End With
-        End Sub
-        Public Overrides Sub _AddNode(ByVal node As ElectricalOMCommon.Tree.TreeNode)
-            With CObj(node)
-                ' Both operands are always evaluated. Busbar trunking switchboards take the
-                ' distribution board path.
-                If .IsSwitchBoard And Not .BusBarTrunkingSystem Then
-                    Me._NodeAddedSwitchBoard(node)
-                Else
-                    Me._NodeAddedDistributionBoard(node)
-                End If
-                ' Receiver blocks are updated only for element nodes attached to a tree view.
-                If node.TreeView IsNot Nothing Then
-                    If TypeOf node Is ElectricalOMCommon.element Then
-                        ElectricalOMCommon.element.UpdateDownReceiverBlockByNode(node)
-                    End If
-
-                End If
-
-            End With
-        End Sub
-
-        Public Overrides Sub _return_to_normal_mode()
-            ' This guard stops re-entry while downstream elements return to normal mode.
-            If Not Me._returning_to_normal_mode Then
-                Me._returning_to_normal_mode = True
-                If Me._presentation_mode Then
-                    ' Positions are captured before the flag flips, so they describe the layout in
-                    ' presentation mode.
-                    Dim pos As List(Of Groups.PositionInformation) = Me._position_information()
-                    Me._presentation_mode = False
-                    Me._return_to_normal_mode_downstream(pos)
-                End If
-                Me._returning_to_normal_mode = False
-            End If
-        End Sub
-        Public Overrides Sub _put_into_presentation_mode()
-            If Not Me._putting_into_presentation_mode Then
-                Me._putting_into_presentation_mode = True
-                ' With no atoms, nothing changes and _presentation_mode keeps its value.
-                If Me.Atoms.Count = 0 Then
-
-                Else
-                    If Not Me._presentation_mode Then
-                        Dim pos As List(Of Groups.PositionInformation) = Me._position_information()
-                        Me._presentation_mode = True
-                        ' Orientation is adjusted before downstream preparation, which uses the
-                        ' positions captured beforehand.
-                        Me._handle_orientation_for_presentation_mode()
-                        Me._prepare_presentation_downstream(pos)
-                    End If
-                End If
-                Me._putting_into_presentation_mode = False
-            End If
         End Sub
 
     End Class

@@ -5,62 +5,18 @@ Imports MiviTro.Professional.vdPrimaries
 
 Namespace Layouts
     <Serializable>
-    Public Class SourceToGroup(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
+    Partial Public Class SourceToGroup(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits DistributionCircuit(Of SourceType, ContainerType)
         Implements Runtime.Serialization.ISerializable
-        Public Overrides Sub GetObjectData(info As System.Runtime.Serialization.SerializationInfo, context As System.Runtime.Serialization.StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(info As System.Runtime.Serialization.SerializationInfo, context As System.Runtime.Serialization.StreamingContext)
-            MyBase.New(info, context)
-        End Sub
         Public Sub New(Doc As Object)
             MyBase.New(Doc)
-        End Sub
-        Public Sub New()
-        End Sub
-        Protected Sub _default_copy_constructor(cp As SourceToGroup(Of SourceType, ContainerType))
-            Dim n As UInteger = Me.Atoms.Length
-            Dim dup_db As CircuitOM
-            Dim other_db As CircuitOM
-            Dim container As RootContainer = _obtain_root_container()
-            For i As Integer = 0 To n - 1
-
-                other_db = cp.List.ElementAt(i)
-
-                If other_db IsNot Nothing Then
-
-                    ' _copied_circuits maps each source circuit to its one duplicate. A circuit
-                    ' met again while cloning reuses the earlier clone instead of being cloned
-                    ' twice.
-                    If container._copied_circuits.ContainsKey(other_db) Then
-                        dup_db = container._copied_circuits(other_db)
-                    Else
-                        dup_db = other_db.clone_with_treenode()
-
-                        container._copied_circuits(other_db) = dup_db
-                    End If
-
-                    _AddCopy(dup_db, i)
-
-                    ' The copy is collapsed without a layout pass, so no layout runs while the
-                    ' copy is still being built.
-                    If cp.List(i) Then _CollapseNoLayout(i)
-                End If
-            Next
         End Sub
         Public Sub New(cp As SourceToGroup(Of SourceType, ContainerType))
             MyBase.New(cp)
             _default_copy_constructor(cp)
         End Sub
-        Public Sub New(cp As SourceToGroup(Of SourceType, ContainerType), _initialization_method As Elements.InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-        End Sub
         Public Sub New(ByVal source_kind As String)
             MyBase.New(source_kind)
-        End Sub
-        Public Sub New(source_kind As String, _T1 As Algo.Relative)
-            MyBase.New(source_kind, _T1)
         End Sub
 #Region "Layout"
         Public Overrides ReadOnly Property Orientation As Algo.Relative
@@ -81,48 +37,11 @@ Namespace Layouts
                 Return Me.T1.GetType
             End Get
         End Property
-        Public Overloads Property BaseOrigin As gPoint
-            Get
-                Return MyBase.Origin()
-            End Get
-            Set(ByVal value As gPoint)
-                MyBase.Origin() = value
-            End Set
-        End Property
-        Public Overrides Property Origin(Optional _cond As Boolean = False) As gPoint
-            Get
-                Return MyBase.Origin(_cond)
-            End Get
-            Set(value As gPoint)
-                ' Setting a point equal to the current origin, as judged by PointsEqual at 6, does
-                ' nothing, so the parent is not shifted again.
-                If Not RootContainer.PointsEqual(value, Origin(), 6) Then
-                    ' The displacement must be taken before the base setter runs. Afterwards the
-                    ' base origin already equals value and the difference would be zero.
-                    Dim displ As gPoint = value - MyBase.Origin()
-                    MyBase.Origin(_cond) = value
-                    ' A SingleSourceOM parent is moved by the same displacement so that it stays
-                    ' aligned with this layout. The offset is kept in c_Origin.
-                    If TypeOf _parent Is SingleSourceOM Then
-                        Dim loc_parent As LayoutOM = _parent
-                        loc_parent.Origin += displ
-                        c_Origin = displ
-                    End If
-                End If
-            End Set
-        End Property
         Public Overrides ReadOnly Property Cumulative As Algo.Cumulative
             Get
                 Return Algo._cumulative(Me.T1)
             End Get
         End Property
-        Public Overrides Sub ResetConnectionsHandler(u As UInteger, obj As CircuitOM)
-            ' Resets are skipped while copying, and while a switchboard is changing its supply.
-            If Not Me.Copying Then
-                Dim manager As SwitchBoardOM = TryCast(obj, SwitchBoardOM)
-                If manager Is Nothing OrElse manager.ChangingSupply = False Then Me._reset_connections_from_index(u, obj)
-            End If
-        End Sub
         Protected Overrides Sub _resize_graphic(ByVal u As UInteger)
             Me.Internal._resize(u)
         End Sub
@@ -276,88 +195,6 @@ OUT:
         End Property
 #End Region
 #Region "InterfaceLayout"
-        Public Overrides Sub Add(who As CircuitOM)
-            Me._obtain_root_container()
-            Me._ReorientateDependent(who)
-
-            MyBase.AddInternal(who)
-        End Sub
-        Public Overrides Sub Add(who As CircuitOM, index As UInteger)
-            Me._obtain_root_container()
-            Me._ReorientateDependent(who)
-
-            MyBase.AddInternal(who, index)
-        End Sub
-        Public Overrides Sub Paste(who As CircuitOM)
-            Me._ReorientateDependent(who)
-
-            MyBase._Paste(who)
-        End Sub
-        Public Overrides Sub Paste(who As CircuitOM, index As UInteger)
-            Me._ReorientateDependent(who)
-
-            MyBase._Paste(who, index)
-        End Sub
-        Public Overrides Sub Remove(where As CircuitOM, Optional remove_devices As Boolean = True, Optional dispose As Boolean = True)
-            ' A circuit that is not a member gives an index of -1 and is ignored.
-            Dim index As Integer = Me.Atoms.IndexOf(where)
-            If index >= 0 Then
-                ' The phase is read before removal because the devices are removed by phase.
-                Dim phase As ElectricalOMCommon.Elements.Phase = where.Phase
-
-                If remove_devices Then Me.RemoveAllDevices(index, phase)
-
-                MyBase._Remove(where, dispose)
-            End If
-        End Sub
-        Public Overrides Sub Remove(index As UInteger, Optional remove_devices As Boolean = True, Optional dispose As Boolean = True)
-            ' Unlike the overload that takes a circuit, this one does not check the index.
-            Dim who As CircuitOM = Me.Atoms(index)
-            Dim phase As ElectricalOMCommon.Elements.Phase = who.Phase
-
-            If remove_devices Then Me.RemoveAllDevices(index, phase)
-
-            MyBase._Remove(who, index, dispose)
-        End Sub
-        Public Overrides Sub Cut(where As CircuitOM, Optional remove_devices As Boolean = True)
-            Dim index As Integer = Me.Atoms.IndexOf(where)
-            Dim phase As ElectricalOMCommon.Elements.Phase = where.Phase
-
-            If remove_devices Then MyBase.RemoveAllDevices(index, phase)
-
-            MyBase.CutInternal(where)
-        End Sub
-        Public Overrides Sub Collapse(index As UInteger)
-            ' The phase is read before the base call, so the internal step gets the phase the
-            ' circuit had at that index.
-            Dim phase As ElectricalOMCommon.Elements.Phase = Me._circuit(index).Phase
-            MyBase.Collapse(index)
-            MyBase._CollapseInternal(index, phase)
-        End Sub
-        Public Overrides Sub Expand(index As UInteger)
-            Dim phase As ElectricalOMCommon.Elements.Phase = Me._circuit(index).Phase
-            MyBase.Expand(index)
-            MyBase._ExpandInternal(index, phase)
-        End Sub
-        Public Overrides Sub PageExistingLayer(circuit As CircuitOM, layer As vdLayer)
-            Dim index As Integer = Me._index_of_incl(circuit)
-            MyBase._PageExistingLayerInternal(circuit, index, layer)
-        End Sub
-        Public Overrides Sub Page(circuit As CircuitOM, Optional force_layer As vdLayer = Nothing)
-            Dim index As Integer = Me._index_of_incl(circuit)
-            MyBase.Page(circuit, index, force_layer)
-            Me._PageInternal(index, circuit)
-        End Sub
-        Public Overrides Sub Restore(circuit As CircuitOM)
-            Dim index As Integer = Me._index_of_incl(circuit)
-            MyBase.Restore(circuit, index)
-            Me._Restore(index)
-        End Sub
-        Public Overridable Overloads Sub Restore(index As UInteger)
-            Dim circuit As CircuitOM = Me._circuit(index)
-            MyBase.Restore(circuit, index)
-            Me._Restore(index)
-        End Sub
         Public Overrides Sub LayoutDependentReceiver(_r As Algo.Relative)
             ' A receiver whose mirror matches this orientation type takes the alternative path.
             If Me.T1.GetType = Algo._mirror(_r).GetType() Then
@@ -372,17 +209,6 @@ OUT:
         Protected Overrides Overloads Sub Resize(ByVal u As UInteger, ByVal _container As Container(Of CircuitOM))
             Me.Resize(u)
             Me.Regrow()
-        End Sub
-
-        Public Overridable Sub InstallDevice(device As VDFTypes.ProtectiveDevice, _grip_selection() As Object)
-            ' Element 1 of the grip selection is the circuit index. Converting a negative or
-            ' non-numeric value to UInteger throws.
-            Dim _index As UInteger = _grip_selection(1)
-            MyBase.InstallDevice(device, _index)
-        End Sub
-        Public Overridable Sub InstallExternalDevice(device As VDFTypes.ProtectiveDevice, _grip_selection() As Object)
-            Dim _index As UInteger = _grip_selection(1)
-            MyBase.InstallExternalDevice(device, _index)
         End Sub
         Public Overridable Sub InstallDeviceAt(device As VDFTypes.ProtectiveDevice, _grip_selection() As Object)
             ' Element 2 is the device index and element 1 is the circuit index.
@@ -444,84 +270,7 @@ OUT:
         Protected Overrides Sub _remove_protective_device_gemcreader(index As Integer, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
             Me._remove_protective_device_gemcreader(index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
-        Public Overrides Sub _transfer_devices(_db As GroupOM, _old_index As UInteger, _new_index As UInteger, _circuit As CircuitOM, _placeholder As Boolean, _copy As Boolean)
-            Dim _finish_index As UInteger = Me._internal_index(_new_index)
-            Dim _start_index As UInteger = _db._internal_index(_old_index)
-
-            ' An external index equal to its internal index means side One. Any other index means
-            ' side Two.
-            Dim _start_side As VDFTypes.FeederSide = If(_old_index = _start_index, VDFTypes.FeederSide.One, VDFTypes.FeederSide.Two)
-            Dim _finish_side As VDFTypes.FeederSide = If(_new_index = _finish_index, VDFTypes.FeederSide.One, VDFTypes.FeederSide.Two)
-
-            ' Devices at the destination are cleared first so that copied devices do not stack on
-            ' top of the ones already there.
-            Me.Internal._remove_all_devices(_finish_index, _finish_side)
-
-            Me.Internal._copy_devices_at(_db.Internal, _start_index, _finish_index, _start_side, _finish_side, _copy, False)
-
-            ' A placeholder slot is not restored.
-            If Not _placeholder Then Me.Internal._restore(_finish_index, _finish_side)
-
-            ' Phases 0, 1 and 2 use one internal slot. Any other phase also carries devices in the
-            ' next two slots, and those are cleared and copied in the same way.
-            Select Case _circuit.Phase
-                Case 0, 1, 2
-                    ''nothing to do
-                Case Else
-                    Me.Internal._remove_all_devices(_finish_index + 1, _finish_side)
-                    Me.Internal._remove_all_devices(_finish_index + 2, _finish_side)
-
-                    Me.Internal._copy_devices_at(_db.Internal, _start_index + 1, _finish_index + 1, _start_side, _finish_side, _copy, False)
-                    Me.Internal._copy_devices_at(_db.Internal, _start_index + 2, _finish_index + 2, _start_side, _finish_side, _copy, False)
-            End Select
-
-            ' Connections are reset only after all slots are filled, so they see the final
-            ' devices.
-            Me._reset_all_connections_from_phase(_finish_index, _circuit.Phase, _finish_side)
-        End Sub
-
-        Public Overrides Function clone() As ExposedOM
-            Return New SourceToGroup(Of SourceType, ContainerType)(Me)
-        End Function
-        Public Overrides Function clone_no_children() As ExposedLayoutOM
-            Return New SourceToGroup(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.Normal)
-        End Function
 #End Region
-        Protected Overridable Function _box_with_final_circuits() As Box
-            Dim box As Box = New Box
-            box.AddBox(Me.Internal._Box)
-
-            Me._final_circuits_to_layout_box(box)
-
-            Return box
-        End Function
-        Public Overrides Sub LayoutFinalCircuit(circuit As CircuitOM, Optional _handle_adjustment As Boolean = True)
-            ' In compacted mode only circuits with forced display are laid out.
-            If Me.CompactedMode AndAlso Not circuit._forced_display Then Return
-
-            Dim index As Integer = Me.Atoms.IndexOf(circuit)
-
-            Me._playout_final_circuit(Me.Atoms, circuit, index, Me.Internal, Me.fpX, Me.fpY)
-
-            ' Conductors are redrawn for every final circuit, meaning every atom that is not a
-            ' GroupOM, because moving one circuit can change the others.
-            Me._draw_conductors_final_circuits(Me.Atoms.Where(Function(_circuit) TypeOf _circuit IsNot GroupOM))
-
-            Me._handle_adjustment_dbs(True)
-        End Sub
-        Public Overrides Sub LayoutFinalCircuit(circuit As CircuitOM, index As UInteger, Optional _handle_adjustment As Boolean = True)
-            If Me.CompactedMode AndAlso Not circuit._forced_display Then Return
-
-            Me._playout_final_circuit(Me.Atoms, circuit, index, Me.Internal, Me.fpX, Me.fpY)
-
-            Me._draw_conductors_final_circuits(Me.Atoms.Where(Function(_circuit) TypeOf _circuit IsNot GroupOM))
-
-            Me._handle_adjustment_dbs(True)
-        End Sub
-        Protected Sub _filter_managed_dbs(ByRef _managed_dbs As IEnumerable(Of CircuitOM), ByRef _pairs As List(Of Algo.Triplet))
-            _managed_dbs = _managed_dbs.Where(Function(_circuit) Not _circuit.IsManualMode)
-            _pairs = _pairs.Where(Function(_pair) Not _pair._circuit.IsManualMode).ToList
-        End Sub
         Public Overrides Sub LayoutDistributionCircuit(circuit As CircuitOM)
             Dim _pairs As List(Of Algo.Triplet)
             Dim _managed_dbs As IEnumerable(Of CircuitOM) = Me._obtain_managed_dbs(_pairs, VDFTypes.FeederSide.One, False)
@@ -545,34 +294,11 @@ OUT:
 
             Me._pdraw_conductors_groups_auto_mode(Me, _managed_dbs, _pairs, Me.pX, Me.pY, Me.switchboards_pX, Me.switchboards_pY)
         End Sub
-
-        Public Overrides Sub Layout(Optional _final_circuits As Boolean = True)
-            Dim _pairs As List(Of Algo.Triplet)
-            Dim _managed_dbs As IEnumerable(Of CircuitOM) = Me._obtain_managed_dbs(_pairs, VDFTypes.FeederSide.One, False)
-
-            ' Final circuits are laid out first because the box used for distribution circuits is
-            ' built from their boxes.
-            If _final_circuits Then
-                Me._playout_final_circuits(Me.Atoms, Me.Internal, Me.fpX, Me.fpY)
-                Me._draw_conductors_final_circuits(Me.Atoms.Where(Function(_circuit) TypeOf _circuit IsNot GroupOM))
-            End If
-
-            Me._playout_distribution_circuits_auto_mode(_managed_dbs, Me.Internal, Me._box_with_final_circuits, Me.pX, Me.pY) ''LAYOUT ASWELL FINAL CIRCUITS
-
-            Me._filter_managed_dbs(_managed_dbs, _pairs)
-
-            Me._pdraw_conductors_groups_auto_mode(Me, _managed_dbs, _pairs, Me.pX, Me.pY, Me.switchboards_pX, Me.switchboards_pY)
-        End Sub
         ''' <summary>
         ''' The side is ignored, and all sides get the same layout.
         ''' </summary>
         Public Overrides Sub Layout(_side As VDFTypes.FeederSide, Optional _final_circuits As Boolean = True)
             Me.Layout(_final_circuits)
-        End Sub
-        Private Sub _draw_conductors_final_circuits(_final_circuits As IEnumerable(Of CircuitOM))
-            For Each circuit In _final_circuits
-                Me._pdraw_conductor(Me.Atoms, Me.Internal, circuit)
-            Next
         End Sub
         Protected Overridable Sub _handle_adjustment_dbs(Optional _do_clean_up As Boolean = False)
             Dim _pairs As List(Of Algo.Triplet)
@@ -594,26 +320,9 @@ OUT:
                 Me._RunLayout()
             End If
         End Sub
-        Public Overrides Sub _HandleAdjustment(Optional _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-
-            ' The same padding rule applies here. Final circuits are realigned before the
-            ' distribution circuits are adjusted.
-            If Me.LastLayoutPadding = Me.pX Then
-                Dim _final_circuits = Me.Atoms.Where(Function(_circuit) TypeOf (_circuit) IsNot GroupOM)
-                Me._palign_final_circuits(_final_circuits, Me.Internal)
-                Me._draw_conductors_final_circuits(_final_circuits)
-
-                Me._handle_adjustment_dbs()
-            Else
-                Me._RunLayout()
-            End If
-        End Sub
 
         Public Overrides Sub DrawConductor(who As CircuitOM)
             Me._pdraw_conductor(Me.Atoms, Me.Internal, who)
-
-        End Sub
-        Public Overrides Sub DrawConductorForMovement(who As CircuitOM)
 
         End Sub
         Public Overrides Sub DrawConductorGroups(who As CircuitOM)
@@ -637,9 +346,6 @@ OUT:
 
             Me._pdraw_conductors_groups_auto_mode(Me, managed_circuits, Pairs, Me.pX, Me.pY, Me.switchboards_pX, Me.switchboards_pY)
         End Sub
-        Public Overrides Sub _ways_repositioned_handler(who As VDFTypes.LinearArrangement, feeder As Primitives.DeviceManager, idx As Integer, side As VDFTypes.FeederSide)
-            Me._ways_repositioned(Algo._bottom, who, feeder, idx)
-        End Sub
         Protected Overridable Sub _final_circuits_to_layout_box(ByRef _box As Box)
             ' Presentation mode bounds the layout by power factor correction boxes instead of
             ' final circuit boxes.
@@ -649,12 +355,6 @@ OUT:
                 Me._add_power_factor_correction_boxes(_box)
             End If
         End Sub
-        Public Overrides Function _layout_box(_side As VDFTypes.FeederSide, ManualMode As Boolean) As Box
-            Dim box As New Box(Me.BoundingBox)
-            ' In manual mode the box is the bounding box alone, without the final circuits.
-            If Not ManualMode Then Me._final_circuits_to_layout_box(box)
-            Return box
-        End Function
 
     End Class
 

@@ -15,7 +15,7 @@ Namespace Layouts
     ''' </summary>
     ''' <typeparam name="SourceType"></typeparam>
     ''' <typeparam name="ContainerType"></typeparam>
-    <Serializable> Public Class SourceToGroupN(Of SourceType As {Class, New, Primitives.FeederOM}, ContainerType As {New, Groups.Container(Of CircuitOM)})
+    <Serializable> Partial Public Class SourceToGroupN(Of SourceType As {Class, New, Primitives.FeederOM}, ContainerType As {New, Groups.Container(Of CircuitOM)})
         Inherits StandardLayoutN(Of SourceType, ContainerType)
         Implements ISerializable, ExposedOM
 
@@ -125,54 +125,6 @@ Namespace Layouts
             Initialize(Orientation2)
         End Sub
 
-        Default Public Overrides ReadOnly Property ElementFromStore(idx As Integer) As CircuitOM
-            Get
-                ' idx is the global index across all containers in Atoms.
-                Return Atoms.ElementAt(idx)
-            End Get
-        End Property
-
-        Public Overrides ReadOnly Property Collapsed(ByVal idx As Integer) As Boolean
-            Get
-                ' The default indexer of Atoms yields the collapsed flag for the slot, not the
-                ' circuit. ElementFromStore uses ElementAt for the circuit.
-                Return Atoms(idx)
-            End Get
-        End Property
-
-        Public Overrides Sub ResetConnectionsHandler(u As UInteger, obj As CircuitOM, _container As BasicContainer(Of CircuitOM))
-            ' The connection reset needs the container's position in _containers, so _container
-            ' must be one of the containers held by Atoms.
-            Dim idx As UInteger = CType(Atoms, ContainerN(Of CircuitOM, ContainerType))._containers.IndexOf(CType(_container, ContainerType))
-            _reset_connections_from_element_index(u, obj, idx)
-        End Sub
-
-        ''' <summary>
-        ''' In charge of reconstructing the VDF layout for a particular feeder.
-        ''' </summary>
-        ''' <param name="number_container"></param>
-        ''' <remarks>The final length of the container must already be set.</remarks>
-        Public Overridable Sub _RegrowN(ByVal number_container As UInteger, ByVal length As UInteger)
-            Dim m() As CircuitOM = CType(Atoms, ContainerN(Of CircuitOM, ContainerType))._containers(CInt(number_container)).ActualModules
-            ' The total breadth is the per-circuit breadth times the container length. For
-            ' example, a breadth of 12.5 with a length of 4 gives 50.
-            Dim nl As Double = _final_circuit_standard_breadth * length
-            ' Breadth and way width are set before _resize, and _resize runs before _draw_ways, so
-            ' the ways are drawn at the new size.
-            Internal._set_final_circuit_standard_breadth(number_container, _final_circuit_standard_breadth)
-            Internal._set_way_width(number_container, _way_width)
-            Internal._resize(number_container, nl)
-            Internal._draw_ways(number_container)
-
-            ' i is the local position inside this container. Only occupied slots get their
-            ' connections reset.
-            For i As Integer = 0 To m.Length - 1
-                If m(i) IsNot Nothing Then
-                    _reset_connections_from_element_index(i, number_container)
-                End If
-            Next
-        End Sub
-
         ''' <summary>
         ''' This method should handle the construction at the LayoutFeeder level. As opposed to FeederLayout this method doesn't automatically move the feeder in the case of an odd substation.
         ''' </summary>
@@ -246,72 +198,6 @@ Namespace Layouts
             _LayoutDependents(who, idx)
             who.Update()
             MyBase._Paste(who, idx)
-        End Sub
-
-        ''' <summary>
-        ''' Removes the circuit and disposes it by default.
-        ''' </summary>
-        ''' <param name="where"></param>
-        ''' <remarks></remarks>
-        Public Overrides Sub Remove(ByVal where As CircuitOM, Optional ByVal remove_devices As Boolean = True, Optional ByVal dispose As Boolean = True)
-            Dim _cont As ContainerType
-            Dim containeridx, lindex As UInteger
-            ' Container, local index and phase are captured before _Remove, because once the
-            ' circuit is removed they can no longer be looked up from it.
-            CType(Atoms, ContainerN(Of CircuitOM, ContainerType))._index_of(where, _cont, containeridx, lindex)
-            Dim _phs As ElectricalOMCommon.Elements.Phase = where.Phase
-            ' Devices are removed while the circuit is still in its slot.
-            If remove_devices Then
-                RemoveAllDevices(lindex, containeridx, _phs)
-            End If
-            MyBase._Remove(where, dispose)
-        End Sub
-
-        Public Overrides Sub Remove(ByVal idx As UInteger, Optional ByVal remove_devices As Boolean = True, Optional ByVal dispose As Boolean = True)
-            With CType(Atoms, ContainerN(Of CircuitOM, ContainerType))
-                Dim _cont As ContainerType
-                Dim containeridx, lindex As UInteger
-                ' The return value is the position inside _cont, and -1 means idx maps to no
-                ' container.
-                Dim cindex As Integer = .ContainerIndex(idx, _cont, lindex)
-                If cindex = -1 Then Throw New Exception("Bad index at SourceToGroupN::Remove().")
-                containeridx = CUInt(cindex)
-                Dim circuit As CircuitOM = _cont(containeridx)
-                Dim _phs As ElectricalOMCommon.Elements.Phase = circuit.Phase
-                If remove_devices Then
-                    RemoveAllDevices(lindex, containeridx, _phs)
-                End If
-                MyBase._Remove(circuit, idx, dispose)
-            End With
-        End Sub
-
-        ''' <summary>
-        ''' Same order as Remove(where), but the circuit goes through CutInternal and is not
-        ''' disposed here.
-        ''' </summary>
-        Public Overrides Sub Cut(ByVal where As CircuitOM, Optional ByVal remove_devices As Boolean = True)
-            Dim _cont As ContainerType
-            Dim containeridx, lindex As UInteger
-            CType(Atoms, ContainerN(Of CircuitOM, ContainerType))._index_of(where, _cont, containeridx, lindex)
-            Dim _phs As ElectricalOMCommon.Elements.Phase = where.Phase
-            If remove_devices Then
-                RemoveAllDevices(lindex, containeridx, _phs)
-            End If
-            MyBase.CutInternal(where)
-        End Sub
-
-        Protected Sub _LayoutDependents(ByVal who As CircuitOM, ByVal index As UInteger)
-            ' NoLayoutDependents is a one-shot flag. When it is set, dependent layout is skipped
-            ' once and the flag is cleared, so the next add or paste of this circuit lays its
-            ' dependents out.
-            If Not who.NoLayoutDependents Then
-                Dim _cont As ContainerType
-                Dim containeridx As UInteger
-                CType(Atoms, ContainerN(Of CircuitOM, ContainerType)).ContainerIndex(index, _cont, containeridx)
-                Internal._layout_dependents_circuit(containeridx, who)
-            Else
-                who.NoLayoutDependents = False
-            End If
         End Sub
 
         ''' <summary>
@@ -393,24 +279,6 @@ Namespace Layouts
             MyBase.Expand(containeridx, CUInt(cindex), FeederSide.One)
         End Sub
 
-        Public Sub _Resize(ByVal number_container As UInt32, ByVal u As UInteger)
-            ' Resizes the ContainerN directly. Resize below instead resizes Internal, addressed by
-            ' the container's position.
-            CType(Atoms, ContainerN(Of CircuitOM, ContainerType))._resize(number_container, u)
-        End Sub
-
-        Protected Overrides Sub Resize(ByVal u As UInteger, ByVal _container As Container(Of CircuitOM))
-            Dim idx As UInteger = CType(Atoms, ContainerN(Of CircuitOM, ContainerType))._containers.IndexOf(CType(_container, ContainerType))
-            Internal._resize(idx, u)
-        End Sub
-
-        Protected Overrides Sub _remove_protective_device_cpd(ByVal index As UInt32, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
-            Dim containeridx As UInteger
-            Dim _cont As ContainerType
-            Dim cindex As Integer = CType(Atoms, ContainerN(Of CircuitOM, ContainerType)).ContainerIndex(index, _cont, containeridx)
-            RemoveCPD(containeridx, cindex, lindex, _label_properties)
-        End Sub
-
         Public Overrides Sub _install_protective_device_cpd(ByVal node As element, ByVal index As UInt32, Optional ByVal lindex As Object = Nothing, Optional ByVal _label_properties As VDFTypes.LabelProperties = Nothing)
             ' Nothing is installed unless node.useCPD is set.
             If node.useCPD Then
@@ -428,13 +296,6 @@ Namespace Layouts
                     InstallExternalDeviceAt(containeridx, device, cindex, li)
                 End If
             End If
-        End Sub
-
-        Protected Overrides Sub _remove_protective_device_rcd(ByVal index As UInt32, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
-            Dim containeridx As UInteger
-            Dim _cont As ContainerType
-            Dim cindex As Integer = CType(Atoms, ContainerN(Of CircuitOM, ContainerType)).ContainerIndex(index, _cont, containeridx)
-            RemoveRCD(containeridx, cindex, lindex, _label_properties)
         End Sub
 
 
@@ -613,11 +474,6 @@ Namespace Layouts
             Return New SourceToGroupN(Of SourceType, ContainerType)(Me)
         End Function
 
-        Public Overrides Function clone_no_children() As ExposedLayoutOM
-            ' Copies the layout without its circuits.
-            Return New SourceToGroupN(Of SourceType, ContainerType)(Me, InitializationMethod.Normal)
-        End Function
-
         ''' <summary>
         ''' Overrides the standard layout to avoid the layout of the dependent devices (CT/VT) because they will be layouted by the substation.
         ''' </summary>
@@ -630,16 +486,6 @@ Namespace Layouts
         End Sub
 
         ''' <summary>
-        ''' Returns the off object for the feeder to the right.
-        ''' </summary>
-        ''' <returns></returns>
-        ''' <remarks>Do not require setting the source orientation.</remarks>
-        Public Overrides Function _off_r(Of R As New, D)() As gPoint
-            ' Returns a new default gPoint, whatever the type arguments.
-            Return New gPoint()
-        End Function
-
-        ''' <summary>
         ''' Returns the off object for the feeder down, here the parameter is the circuit group's bouding box.
         ''' </summary>
         ''' <returns></returns>
@@ -649,12 +495,6 @@ Namespace Layouts
             Return New gPoint()
         End Function
 
-        Public Overloads Sub _ways_repositioned_handler(ByVal who As LinearArrangement, ByVal feeder As DeviceManager, ByVal idx As Integer, ByVal _number_container As UInt16)
-            ' _number_container is a position in _containers.
-            Dim _container As ContainerType = CType(Atoms, ContainerN(Of CircuitOM, ContainerType))._containers(_number_container)
-            _ways_repositioned(who, feeder, CUInt(idx), _container)
-        End Sub
-
         ''' <summary>
         ''' Code to capture the dimensions of each concrete container.
         ''' </summary>
@@ -662,60 +502,6 @@ Namespace Layouts
         ''' <remarks></remarks>
         Protected Overrides Sub CaptureDimensions(ByVal _from_container As BasicContainer(Of CircuitOM))
             CType(Atoms, ContainerN(Of CircuitOM, ContainerType)).CaptureDimensions(CType(_from_container, ContainerN(Of CircuitOM, ContainerType)))
-        End Sub
-
-        ''' <summary>
-        ''' Layout the feeder.
-        ''' </summary>
-        Public Overrides Sub Layout(Optional ByVal _final_circuits As Boolean = True)
-            With CType(Atoms, ContainerN(Of CircuitOM, ContainerType))
-                For u As Integer = 0 To ._containers.Count - 1
-                    Dim _cont As ContainerType = ._containers(u)
-                    Dim _dm As DeviceManager = Internal._components(u)
-                    Dim bx As New Box
-
-                    ' The origin takes the larger of each point and its fixed counterpart, so the
-                    ' fixed point acts as a lower bound. For example, PointX 10 and FixedPointX 25
-                    ' give 25.
-                    Internal._layout_final_circuits(u, _cont, System.Math.Max(PointX, FixedPointX), System.Math.Max(PointY, FixedPointY))
-                    ' Update runs before measuring, so the device manager box and the circuit
-                    ' bounding boxes reflect the final circuits just laid out.
-                    Update()
-                    bx.AddBox(_dm._Box)
-
-                    ' The box unites the device manager with every circuit that is not a LayoutOM.
-                    ' Distribution circuits are then placed against that box.
-                    For Each circuit As CircuitOM In _cont.Where(Function(obj) TypeOf obj IsNot LayoutOM)
-                        bx.AddBox(circuit.BoundingBox)
-                    Next
-
-                    Internal._layout_distribution_circuits_auto_mode(u, _cont, bx, System.Math.Max(PointX, FixedPointX), System.Math.Max(PointY, FixedPointY))
-                Next
-            End With
-        End Sub
-
-        'Dependencias
-        Public Overrides Sub DrawConductor(ByVal element As CircuitOM)
-            Dim _cont As ContainerType
-            Dim containeridx, lindex As UInteger
-            CType(Atoms, ContainerN(Of CircuitOM, ContainerType))._index_of(element, _cont, containeridx, lindex)
-            Internal._draw_conductor(lindex, _cont, System.Math.Max(PointX, FixedPointX), System.Math.Max(PointY, FixedPointY), element)
-        End Sub
-
-        Public Overrides Sub DrawConductorGroups(ByVal element As CircuitOM)
-            Dim _cont As ContainerType
-            Dim containeridx, lindex As UInteger
-            CType(Atoms, ContainerN(Of CircuitOM, ContainerType))._index_of(element, _cont, containeridx, lindex)
-            ' Only the LayoutOM entries of the circuit's container are passed as the groups to
-            ' connect.
-            Internal._draw_conductor_groups(lindex, _cont, _cont.Where(Function(circuit) TypeOf circuit Is LayoutOM).ToList(), System.Math.Max(PointX, FixedPointX), System.Math.Max(PointY, FixedPointY), element)
-        End Sub
-
-        Public Overrides Sub DrawConductorGroupsAutoMode(ByVal element As CircuitOM)
-            Dim _cont As ContainerType
-            Dim containeridx, lindex As UInteger
-            CType(Atoms, ContainerN(Of CircuitOM, ContainerType))._index_of(element, _cont, containeridx, lindex)
-            Internal._draw_conductor_groups(lindex, _cont, _cont.Where(Function(circuit) TypeOf circuit Is LayoutOM).ToList(), System.Math.Max(PointX, FixedPointX), System.Math.Max(PointY, FixedPointY), element)
         End Sub
 
     End Class

@@ -1,7 +1,7 @@
 Imports System.Runtime.Serialization
 
 Namespace Layouts
-    <Serializable()>
+    
     Partial Public Class SourceToSupply(Of SourceType As {New, Class, PelmeRa.Primitives.FeederOM},
                                               ContainerType As {Groups.BasicContainer(Of PelmeRa.Primitives.CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
@@ -136,40 +136,6 @@ Namespace Layouts
             Dim retArr = tmpList.ToArray()
 
             Array.Sort(retArr, New FedFromComparer(Me))
-
-            Return retArr
-        End Function
-
-        ''' <summary>
-        ''' This gives the ascending order of the chosen slots, which is where the sorted entries
-        ''' are written, so unchosen slots stay put.
-        ''' </summary>
-        Protected Function _obtain_standard_sort(_array As UInteger()) As UInteger()
-
-            Dim _return As Object = _array.Clone
-            Array.Sort(_return)
-            Return _return
-
-        End Function
-
-        ''' <summary>
-        ''' Single sources are excluded here and keep their slots, unless
-        ''' _keep_feeds_of_a_board_together moves them.
-        ''' </summary>
-        Protected Function _sort_by_supply_terminal() As UInteger()
-            Dim supply As PelmeRa.Primitives.CircuitOM
-
-            Dim tmpList As New List(Of UInteger)
-            For u As Integer = 0 To _supplies.Length() - 1
-                supply = _supplies.Item(u)
-                If supply IsNot Nothing And TypeOf supply IsNot PelmeRa.Primitives.SingleSourceOM Then
-                    tmpList.Add(u)
-                End If
-            Next
-
-            Dim retArr = tmpList.ToArray()
-
-            Array.Sort(retArr, _comparer_from_index())
 
             Return retArr
         End Function
@@ -329,18 +295,7 @@ Namespace Layouts
             _standard_sort = tmpList.ToArray()
         End Sub
 
-        ''' <summary>
-        ''' Both arrays are expected to have the same length.
-        ''' </summary>
-        Protected Function _same_order(_array_a As UInteger(), _array_b As UInteger())
-            For u As Integer = 0 To _array_a.Length - 1
-                If _array_a(u) <> _array_b(u) Then Return False
-            Next
-
-            Return True
-        End Function
-
-        Public Sub _perform_supplies_reordering()
+        Public Sub _perform_supplies_reordering() Implements Primitives.SwitchBoardOM._perform_supplies_reordering
             _check_undo()
 
             Dim _has_tie_slot As Boolean = Me._has_tie_slot()
@@ -357,7 +312,7 @@ Namespace Layouts
             _replace_supplies(True, False)
         End Sub
 
-        Public Sub _perform_supplies_reordering_and_redraw_conductors()
+        Public Sub _perform_supplies_reordering_and_redraw_conductors() Implements Primitives.SwitchBoardOM._perform_supplies_reordering_and_redraw_conductors
             _check_undo()
 
             ' The central switchboard is captured before reordering. In manual mode only
@@ -375,16 +330,12 @@ Namespace Layouts
         ''' <summary>
         ''' The call recurses along the active-next chain and stops at the first board with no next.
         ''' </summary>
-        Public Sub _perform_supplies_reordering_for_coupled_arrangement()
+        Public Sub _perform_supplies_reordering_for_coupled_arrangement() Implements Primitives.SwitchBoardOM._perform_supplies_reordering_for_coupled_arrangement
             Dim _active_next As PelmeRa.Primitives.SwitchBoardOM = _get_active_next()
 
             _perform_supplies_reordering()
             If _active_next Is Nothing Then Return
             _active_next._perform_supplies_reordering_for_coupled_arrangement()
-        End Sub
-
-        Protected Overridable Sub _remove_supply_pre_op(_u As UInteger)
-            _remove_supply(_u)
         End Sub
 
         Protected Overridable Sub _remove_supply_post_op()
@@ -419,7 +370,7 @@ Namespace Layouts
         ''' </summary>
         Protected Sub _remove_parallel_switches(u As UInteger)
             Try
-                Dim _db_whole = CType(TreeNode, ElectricalOMCommon.DistributionBoard)
+                Dim _db_whole = CType(TreeNode, ElectricalOMCommon.db)
                 If TypeOf Supplies.Item(u) Is PelmeRa.Primitives.SingleSourceOM AndAlso TypeOf Supplies.Item(u).TreeNode Is ElectricalOMCommon.supply Then
                     Dim _db = CType(Supplies.Item(u).TreeNode, ElectricalOMCommon.supply)
                     If (_db.ParallelSources IsNot Nothing AndAlso _db.ParallelSources.Count > 1) OrElse (_db.ParallelNonIndenticalSources IsNot Nothing AndAlso _db.ParallelNonIndenticalSources.Count > 1) Then
@@ -448,15 +399,15 @@ Namespace Layouts
                     If _db_whole.ParallelSwitches.Count > 1 Then
                         Dim sb = _switchboards.Item(u)
                         If _db_whole.AllowParallelSources Then
-                            Dim _node_switchboard = CType(sb.TreeNode, ElectricalOMCommon.DistributionBoard)
+                            Dim _node_switchboard = CType(sb.TreeNode, ElectricalOMCommon.db)
                             If _db_whole.ParallelSwitches.Contains(_node_switchboard) Then
 
-                                Dim _switches As New List(Of ElectricalOMCommon.DistributionBoard)
-                                For Each k As ElectricalOMCommon.DistributionBoard In _db_whole.ParallelSwitches
+                                Dim _switches As New List(Of ElectricalOMCommon.db)
+                                For Each k As ElectricalOMCommon.db In _db_whole.ParallelSwitches
                                     If k IsNot _node_switchboard Then _switches.Add(k)
                                 Next
 
-                                For Each k As ElectricalOMCommon.DistributionBoard In _switches
+                                For Each k As ElectricalOMCommon.db In _switches
                                     k.ParallelSwitches = _switches
                                 Next
 
@@ -500,17 +451,6 @@ Namespace Layouts
             End If
 
             _RemoveSupply(u)
-        End Sub
-
-        Public Sub _internal_make_closed(u As UInteger)
-            Dim _root_container As RootContainer = _obtain_root_container()
-            ' Nothing happens while the root container is missing or copying a board.
-            If _root_container Is Nothing OrElse _root_container._copying_db Then Return
-
-            _check_undo()
-            Internal._make_closed(u)
-
-            _closed._val = True
         End Sub
     End Class
 End Namespace

@@ -9,7 +9,7 @@ Imports MiviTro.Professional.vdPrimaries
 
 Namespace Layouts
 
-    <Serializable>
+    
     Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM, ISerializable
@@ -26,60 +26,8 @@ Namespace Layouts
             End If
         End Sub
 
-        ''' <summary>
-        ''' Mirror of the next-board case: the previous board's side B is not reversed and this
-        ''' board's side A is. Unlike the next-board case, there is no check for a missing previous
-        ''' board.
-        ''' </summary>
-        Protected Sub _coupled_devices_orientation_for_previous()
-            _get_active_previous()._coupler_devices_reversed_b(False)
-            _coupler_devices_reversed_a(True)
-        End Sub
-
-        ''' <summary>
-        ''' Order matters: the undo check runs before anything changes, and orientation is set
-        ''' before the passage is activated so the passage uses the new direction.
-        ''' </summary>
-        Overridable Sub MakeClosedForNextSwitchboard()
-            _check_undo()
-            _pre_make_closed_other_op()
-            _coupled_devices_orientation_for_next()
-            _activate_passage(_get_active_next)
-            _post_make_closed_other_op()
-        End Sub
-
 #Region "Coupling Devices"
 
-        ''' <summary>
-        ''' Returns each supply that feeds a switchboard found through parallel reach, each supply
-        ''' only once. This board is skipped, and so is any device whose side B is not visible.
-        ''' </summary>
-        Public Function getAllSuppliesFromCouplersForParallelSelection() As List(Of supply)
-            Dim lst_devices As New List(Of SwitchBoardOM)
-            _optain_parallel_reach(lst_devices)
-            Dim lstProcessedSBs As New List(Of CircuitOM)
-            Dim final_list As New List(Of supply)
-            Dim ss As String = ""
-            For Each device In lst_devices
-                If device IsNot Me AndAlso device.Internal._side_b_visible = vdFigure.VisibilityEnum.Visible Then
-                    For Each circ As LayoutOM In device.Switchboards
-                        ' A switchboard reached through several devices is handled once, so its
-                        ' supply comes from the first device that lists it.
-                        If Not lstProcessedSBs.Contains(circ) Then
-                            lstProcessedSBs.Add(circ)
-                            ' Supplies and Switchboards are matched by position: Switchboards(2)
-                            ' is fed by Supplies(2).
-                            Dim supply_circ As LayoutOM = device.Supplies(device.Switchboards.IndexOf(circ))
-                            If TypeOf supply_circ.TreeNode Is supply AndAlso Not final_list.Contains(supply_circ.TreeNode) Then
-                                ss &= supply_circ.TreeNode.Text & vbNewLine
-                                final_list.Add(supply_circ.TreeNode)
-                            End If
-                        End If
-                    Next
-                End If
-            Next
-            Return final_list
-        End Function
 
         ''' <summary>
         ''' True when any coupled device other than this one lists the switchboard. This board's own
@@ -124,52 +72,6 @@ Namespace Layouts
                 End If
             Next
             Return final_list
-        End Function
-
-        ''' <summary>
-        ''' Maps each switchboard to its supply when that supply is among the chosen parallel
-        ''' sources. This board's own switchboards go in first, then those reached through couplers.
-        ''' Returns Nothing when this is not a SwitchBoardOM.
-        ''' </summary>
-        Public Function getParallelDBsToCalc(ByVal parallelsources As List(Of supply)) As Dictionary(Of DistributionBoard, supply)
-            If TypeOf Me Is SwitchBoardOM Then
-                Dim this As SwitchBoardOM = Me
-                Dim final_list As New Dictionary(Of DistributionBoard, supply)
-                Dim lstProcessedSBs As New List(Of CircuitOM)
-                For Each circ As SwitchBoardOM In this.Switchboards
-                    If circ IsNot this Then
-                        ' Own switchboards are marked as processed so the coupled pass cannot add
-                        ' them again. A repeat key would make Dictionary.Add throw.
-                        lstProcessedSBs.Add(circ)
-                        If TypeOf this.Supplies(this.Switchboards.IndexOf(circ)).TreeNode Is supply AndAlso parallelsources.Contains(this.Supplies(this.Switchboards.IndexOf(circ)).TreeNode) Then
-                            final_list.Add(circ.TreeNode, circ.Supplies(this.Switchboards.IndexOf(circ)).TreeNode)
-                        End If
-                    End If
-                Next
-                Dim lst_devices As New List(Of SwitchBoardOM)
-                _optain_parallel_reach(lst_devices)
-                Dim final_list_sources As New List(Of supply)
-                For Each device In lst_devices
-                    If device IsNot Me AndAlso device.Internal._side_b_visible = vdFigure.VisibilityEnum.Visible Then
-                        For Each circ As LayoutOM In device.Switchboards
-                            If TypeOf circ Is SwitchBoardOM Then
-                                Dim ex_device As SwitchBoardOM = circ
-                                If Not lstProcessedSBs.Contains(circ) Then
-                                    lstProcessedSBs.Add(circ)
-                                    Dim supply_circ As CircuitOM = device.Supplies(device.Switchboards.IndexOf(circ))
-                                    If TypeOf supply_circ.TreeNode Is supply AndAlso Not final_list_sources.Contains(supply_circ.TreeNode) Then
-                                        If parallelsources.Contains(supply_circ.TreeNode) Then
-                                            final_list.Add(ex_device.TreeNode, supply_circ.TreeNode)
-                                        End If
-                                    End If
-                                End If
-                            End If
-                        Next
-                    End If
-                Next
-                Return final_list
-            End If
-            Return Nothing
         End Function
 
         ''' <summary>
@@ -285,37 +187,6 @@ Namespace Layouts
         End Sub
 
         ''' <summary>
-        ''' Opens the switches of this board's own switchboards. It also opens coupled switches
-        ''' whose supply is a SingleSourceOM and places them again, then clears the ties by passing
-        ''' Nothing.
-        ''' </summary>
-        Public Sub _MakeOpenSwitchForParallelSuppliesNonIdentical()
-            For Each device As SwitchBoardOM In Switchboards
-                If device IsNot Me Then
-                    If TypeOf device Is SourceToSupply(Of SourceType, ContainerType) Then
-                        Dim circ_this As SourceToSupply(Of SourceType, ContainerType) = device
-                        circ_this._internal_make_open(device.Switchboards.IndexOf(device), False)
-                    End If
-                End If
-            Next
-
-            Dim lst_devices As New List(Of SwitchBoardOM)
-            _optain_all_coupled_switchboards(lst_devices, False, True, False)
-            For Each device In lst_devices
-                If device IsNot Me Then
-                    For Each sup As SwitchBoardOM In device.Switchboards
-                        If TypeOf device.Supplies(device.Switchboards.IndexOf(sup)) Is SingleSourceOM AndAlso TypeOf sup Is SourceToSupply(Of SourceType, ContainerType) Then
-                            Dim device_this As SourceToSupply(Of SourceType, ContainerType) = device
-                            device_this._internal_make_open(device.Switchboards.IndexOf(sup), False)
-                            device_this._handle_placement(device.Supplies(device.Switchboards.IndexOf(sup)), device.Switchboards.IndexOf(sup))
-                        End If
-                    Next
-                End If
-            Next
-            Me._show_parallel_through_ties(Nothing)
-        End Sub
-
-        ''' <summary>
         ''' Me.TreeNode.Parent must be a supply. Switches for supplies in either parallel list are
         ''' closed. Other switches are opened only when forceOpen is True, otherwise left as they
         ''' are. Each supply's device is taken from the first entry of its ListAllSwitchboards.
@@ -348,7 +219,7 @@ Namespace Layouts
             MakeCloseOpenSwitchForParrallelCouplingSections(tmplst, False)
         End Sub
 
-        Public Sub _MakeCloseOpenSwitchForParallelSwitches()
+        Public Sub _MakeCloseOpenSwitchForParallelSwitches() Implements SwitchBoardOM.MakeCloseOpenSwitchForParallelSwitches
             ' With no root container, multi-tree sources stay disallowed (False).
             Dim root As RootContainer = Me._obtain_root_container
             Dim multitreesourceallowed As Boolean

@@ -11,39 +11,12 @@ Imports Wintellect.PowerCollections
 
 Namespace Layouts
 
-    <Serializable>
-    Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
+    
+    Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM, ISerializable
-        ''' <summary>
-        ''' The orientation of coupled devices must be set before the passage is activated toward
-        ''' the active previous board.
-        ''' </summary>
-        Public Overridable Sub MakeClosedForPreviousSwitchboard()
-            _check_undo()
-            _pre_make_closed_other_op()
-            _coupled_devices_orientation_for_previous()
-            _activate_passage(_get_active_previous)
-            _post_make_closed_other_op()
-        End Sub
 
 #Region "Change of supply"
-        ''' <summary>
-        ''' Padding entries are removed for both the given board and this one. A board that is not
-        ''' in _switchboards has index -1 and is skipped.
-        ''' </summary>
-        Protected Sub _clear_conductor_paddings_for_change_of_supply(_switchboard As SwitchBoardOM)
-            _check_undo()
-            Dim i = _switchboards.IndexOf(_switchboard)
-            Dim i2 = _switchboards.IndexOf(Me)
-            If i <> -1 Then
-                _conductor_padding.Remove(_retrieve_key(_layout_manager._val, _supplies_indices(i)))
-            End If
-            If i2 <> -1 Then
-                _conductor_padding.Remove(_retrieve_key(_layout_manager._val, _supplies_indices(i2)))
-            End If
-
-        End Sub
 
         Protected Sub _clear_conductor_paddings(_switchboard As SourceToSupply(Of SourceType, ContainerType))
 
@@ -59,23 +32,6 @@ Namespace Layouts
                 previous._add_group_coord_below(visited)
             End If
         End Sub
-        ''' <summary>
-        ''' A supply is refused when it already lies downstream of this board or has no Supply. It
-        ''' is also refused when the first layout of its supply is orphaned, and an empty list
-        ''' passes that test.
-        ''' </summary>
-        Public Function _allowable_activation_internal(_downstream_groups As OrderedSet(Of GroupOM), _supply As GroupOM) As Boolean
-
-            If _downstream_groups.Contains(_supply) Then
-                Return False
-            ElseIf _supply.Supply Is Nothing Then
-                ' DirectCast throws InvalidCastException if Supply is not a GroupOM.
-                Return False
-            ElseIf DirectCast(_supply.Supply, GroupOM).List.Count() > 0 AndAlso DirectCast(DirectCast(_supply.Supply, GroupOM).List(0), LayoutOM).Orphaned Then
-                Return False
-            End If
-            Return True
-        End Function
 
         ''' <summary>
         ''' This counts as closed only if the previous board's left switch is not open and one of
@@ -95,55 +51,6 @@ Namespace Layouts
             If _switchboard IsNot Nothing AndAlso Not _switchboard._right_switch_open AndAlso (_switchboard.ActiveSupply Is Me OrElse ActiveSupply Is _switchboard) Then Return True
             Return False
         End Function
-        ''' <summary>
-        ''' The result is collected in the set passed in, and callers do not read the return value.
-        ''' Recursive calls use the default _inclusive True, so every board along a chain of closed
-        ''' switches adds its own groups.
-        ''' </summary>
-        Public Function _downstream_groups_from_left_closed(ByRef _downstream_groups As OrderedSet(Of GroupOM), Optional _inclusive As Boolean = True) As OrderedSet(Of GroupOM)
-            Dim _previous = _get_active_previous()
-            If _inclusive Then
-                Dim dummy = New List(Of CircuitOM)
-                _downstream_groups.AddMany(_downstream_groups_not_eligible_for_supply(dummy))
-            End If
-            If _previous IsNot Nothing AndAlso _previous_switch_closed() Then
-                _previous._downstream_groups_from_left_closed(_downstream_groups)
-            End If
-        End Function
-
-        Public Function _downstream_groups_from_right_closed(ByRef _downstream_groups As OrderedSet(Of GroupOM), Optional _inclusive As Boolean = True) As OrderedSet(Of GroupOM)
-
-            Dim _next = _get_active_next()
-            If _inclusive Then
-                Dim dummy = New List(Of CircuitOM)
-                _downstream_groups.AddMany(_downstream_groups_not_eligible_for_supply(dummy))
-            End If
-            If _next IsNot Nothing AndAlso _next_switch_closed() Then
-                _next._downstream_groups_from_right_closed(_downstream_groups)
-            End If
-        End Function
-
-        ''' <summary>
-        ''' The downstream set is widened through every closed neighbour in both directions before
-        ''' the supply at _u is tested. An index out of range, or a Nothing entry, gives False.
-        ''' </summary>
-        Public Function _allowable_activation(_u As UInteger) As Boolean Implements LayoutOM._allowable_activation
-            Dim _ungroup_supply_list As New List(Of CircuitOM)
-            Dim _downstream_groups = _downstream_groups_not_eligible_for_supply(_ungroup_supply_list)
-            Dim _previous = _get_active_previous()
-            Dim _next = _get_active_next()
-            If _previous IsNot Nothing AndAlso _previous_switch_closed() Then
-                _downstream_groups_from_left_closed(_downstream_groups)
-            End If
-            If _next IsNot Nothing AndAlso _next_switch_closed() Then
-                _downstream_groups_from_right_closed(_downstream_groups)
-            End If
-            If _u < _supplies.Length AndAlso _supplies(_u) IsNot Nothing Then
-                Return _allowable_activation_internal(_downstream_groups, _supplies(_u))
-            Else
-                Return False
-            End If
-        End Function
 
         ''' <summary>
         ''' Indices below Atoms.Length are not supplies. For example, with Atoms.Length 3, _u 5
@@ -156,65 +63,6 @@ Namespace Layouts
                 Return False
             End If
         End Function
-
-        ''' <summary>
-        ''' This must follow _open_close_pre_op with the same _guid, because layout is re-enabled
-        ''' here and the changing-supply flags on both boards are cleared. A _from_index of -1 skips
-        ''' collapsing the previously fed container.
-        ''' </summary>
-        Public Sub _make_closed_post_op(_switchboard As SourceToSupply(Of SourceType, ContainerType), _supply As LayoutOM, _from_index As Integer, _root_container As RootContainer, _guid As Guid)
-            _check_undo()
-            MoveElements(_switchboard)
-            _clear_conductor_paddings(_switchboard)
-            _switchboard._fill_extensions_container()
-            _switchboard.AddFigure()
-            _root_container.EnableLayout(_guid)
-            _changing_supply = False
-            _switchboard.ChangingSupply = False
-            _switchboard._add_group_coord_below(Nothing)
-            If _root_container._contains_key(Me) Then
-                _root_container._recreate_layers_item(Me, _switchboard)
-                If _from_index <> -1 Then
-                    _supply.CollapseContainer(_from_index)
-
-                End If
-            Else
-                Dim central = _switchboard._obtain_central_switchboard()
-                central.Update()
-                If central.LayoutManager IsNot Nothing Then
-                    central.LayoutManager._SendForLayout(central)
-                End If
-            End If
-
-
-        End Sub
-
-        ''' <summary>
-        ''' The changing-supply flags are set before anything is moved. _guid receives the token
-        ''' from DisableLayout, which _make_closed_post_op must hand back to EnableLayout. State is
-        ''' copied to the new board before this board is removed from the layout manager and the
-        ''' drawing, and only then opened.
-        ''' </summary>
-        Public Sub _open_close_pre_op(ByRef _guid As Guid, _root_container As RootContainer, _switchboard As SourceToSupply(Of SourceType, ContainerType), Optional forParallel As Boolean = False, Optional following_path As Boolean = False)
-            _check_undo()
-            _changing_supply = True
-            _switchboard._changing_supply = True
-            _switchboard._Layer = Layer
-            _guid = _root_container.DisableLayout()
-            _replace_all_conductor_paddings(_switchboard)
-            _switchboard._mirror_db(Me)
-            _switchboard._point_to_same_objects(Me)
-            _switchboard.__active_switchboard = False
-            _switchboard.Floating = True
-            _remove_to_layout_manager()
-            _remove_figure_to_vdgroup()
-            RemoveFigure()
-
-
-            _make_open(_switchboard, following_path)
-            _switchboard._move_nodes(TreeNode)
-
-        End Sub
         Public Overridable Sub MakeClosed(u As UInteger, for_parallel As Boolean, Optional for_make_orphand As Boolean = False) Implements SwitchBoardOM.MakeClosed
             GlobalData.UnderOpenCloseSwitch = True
             _check_undo()
@@ -420,29 +268,6 @@ Namespace Layouts
             GlobalData.UnderOpenCloseSwitch = False
 
         End Sub
-
-
-        ''' <summary>
-        ''' The occupied flag is only ever set here, never cleared.
-        ''' </summary>
-        Public Sub _btsection_care(switchboard As SourceToSupply(Of SourceType, ContainerType))
-            For Each item As SwitchBoardOM In switchboard.Switchboards
-                For Each [object] In item.Supplies
-                    If TypeOf [object] Is BusBarTrunkingSectionOM Then
-                        CType([object], BusBarTrunkingSectionOM).HasOccupiedSupplyBySwitchboard = True
-                    End If
-                Next
-            Next
-        End Sub
-        ''' <summary>
-        ''' Node properties are copied only when this board is coupled and both nodes are
-        ''' DistributionBoards.
-        ''' </summary>
-        Public Sub _coupling_swb_care(switchboard As SourceToSupply(Of SourceType, ContainerType))
-            If IsCoupled AndAlso TypeOf switchboard.TreeNode Is DistributionBoard AndAlso TypeOf ActiveSwitchboard.TreeNode Is DistributionBoard Then
-                _copy_node_properties_internal(ActiveSwitchboard.TreeNode, switchboard.TreeNode)
-            End If
-        End Sub
         ''' <summary>
         ''' All six device-usage flags are turned off. Nodes that are not DistributionBoards are
         ''' left alone.
@@ -482,7 +307,7 @@ Namespace Layouts
         ''' RCD settings are then copied to the other end's incomer. The other end is recorded for
         ''' undo before any change is made.
         ''' </summary>
-        Protected Function _show_tie_feeding_device(node As element, _cpd As Boolean) As Boolean Implements SwitchBoardOM._show_tie_feeding_device
+        Protected Function _show_tie_feeding_device(node As element, _cpd As Boolean) As Boolean Implements SwitchBoardOM._show_tie_feeding_device, Primitives.SwitchBoardOM._show_tie_feeding_device
             Dim _root_container = _obtain_root_container()
             Dim _switchboard = TryCast(CType(node, ElectricalOMCommon.Tree.TreeNode)?.Tag, SwitchBoardOM)
             Dim _tie = If(_root_container Is Nothing OrElse _switchboard Is Nothing, Nothing, _root_container.TieOfSlot(_switchboard))
@@ -508,55 +333,6 @@ Namespace Layouts
 
             Return True
         End Function
-        ''' <summary>
-        ''' This copies across a tie with incomer and outgoing roles crossed: the source's incomer
-        ''' settings become the target's outgoing settings, and the reverse. For example, a source
-        ''' with an incomer RCD and no outgoing RCD gives the target _use_rcd True and
-        ''' _useIncomerEarth False. CPD poles are copied straight across.
-        ''' </summary>
-        Protected Sub _exchange_couple_switchboard_devices(_from_node As DistributionBoard, _to_node As DistributionBoard)
-            _to_node._use_rcd = _from_node._useIncomerEarth
-            _to_node._useCPD = _from_node._useIncomerSC
-            _to_node._useIncomerEarth = _from_node.use_rcd
-            _to_node._useIncomerSC = _from_node.useCPD
-            _to_node._DeviceSettingsIncomer = DeviceIn.CopySettings(_from_node.DeviceInSC, _from_node._DeviceSettings, False)
-            _to_node._PDSCIncomerId = _from_node._PDSCId
-            _to_node._DeviceSettings = DeviceIn.CopySettings(_from_node.DeviceInIncomerSC, _from_node._DeviceSettingsIncomer, False)
-            _to_node._PDSCId = _from_node._PDSCIncomerId
-            _to_node._CPDPoles = _from_node.CPDPoles
-            _to_node._RCDId = _from_node._RCDIncomerId
-            _to_node._Inn_RCD = _from_node.IncomerInn_RCD
-            _to_node._RCDAdjustableSec = _from_node.IncomerRCDAdjustableSec
-
-            _to_node._RCDIncomerId = _from_node._RCDId
-            _to_node._IncomerInn_RCD = _from_node.Inn_RCD
-            _to_node._IncomerRCDAdjustableSec = _from_node.RCDAdjustableSec
-
-            _to_node._mirror_conductor(_from_node, False, True, True)
-
-
-            ' Setting the backing field to True first means the property assignment always goes
-            ' from True to False. When the source hides its conductor, the target keeps its
-            ' current setting.
-            If Not _from_node.HideConductor Then
-                _to_node._HideConductor = True
-                _to_node.HideConductor = False
-            End If
-
-        End Sub
-        ''' <summary>
-        ''' This is the uncrossed counterpart of _exchange_couple_switchboard_devices. The usage
-        ''' flags and the isolating switch rating are copied as they are, and device settings and
-        ''' ids are left untouched.
-        ''' </summary>
-        Protected Sub _copy_node_protective_devices_usage_internal(_from_node As DistributionBoard, _to_node As DistributionBoard)
-            _to_node._use_rcd = _from_node.use_rcd
-            _to_node._useCPD = _from_node.useCPD
-            _to_node._useIncomerEarth = _from_node.useIncomerEarth
-            _to_node._useIncomerSC = _from_node.useIncomerSC
-            _to_node._use_isolating_switch = _from_node.use_isolating_switch
-            _to_node._isolating_switch_ampare = _from_node._isolating_switch_ampare
-        End Sub
 
     End Class
 End Namespace

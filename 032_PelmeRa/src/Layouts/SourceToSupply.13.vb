@@ -4,7 +4,7 @@ Imports PelmeRa.VDFTypes
 Imports ElectricalOMCommon
 
 Namespace Layouts
-    <System.Serializable()>
+    
     Partial Public Class SourceToSupply(Of SourceType As {PelmeRa.Primitives.FeederOM, Class, New},
                                    ContainerType As {PelmeRa.Groups.BasicContainer(Of PelmeRa.Primitives.CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
@@ -209,15 +209,6 @@ Namespace Layouts
             End If
         End Sub
         ''' <summary>
-        ''' Does nothing unless the board is in a group and is the active switchboard.
-        ''' </summary>
-        Public Sub RefreshPlaceHoldersCableLabels()
-            'This is the case functions that are doing the schematics changes
-            If Group IsNot Nothing AndAlso _active_switchboard Then
-                Group._db_cable_change(Me)
-            End If
-        End Sub
-        ''' <summary>
         ''' Relabels only the linked board whose tree node is db. Its position in Switchboards is
         ''' used as the conductor slot.
         ''' </summary>
@@ -236,7 +227,7 @@ Namespace Layouts
                 End If
             Next
         End Sub
-        Public Overrides Sub CableSymbolization(Optional redraw As Boolean = True, Optional for_refresh As Boolean = False)
+        Public Overrides Sub CableSymbolization(Optional redraw As Boolean = True, Optional for_refresh As Boolean = False) Implements Primitives.CircuitOM.CableSymbolization
             _check_undo()
             _cable_symbolization_internal()
             ' With for_refresh, every other linked board also gets its conductor label rebuilt, at
@@ -271,7 +262,7 @@ Namespace Layouts
                 _make_supply_nodes_occupied(CUInt(_index))
             End If
         End Sub
-        Public Sub MakeOpen(_other_board As Primitives.SwitchBoardOM, following_path As Boolean)
+        Public Sub MakeOpen(_other_board As Primitives.SwitchBoardOM, following_path As Boolean) Implements Primitives.SwitchBoardOM.MakeOpen
             Dim _index As UInteger
             ' This only runs when a supply is active. Otherwise neither this board nor the other
             ' board changes.
@@ -302,19 +293,6 @@ Namespace Layouts
             End If
             Return False
         End Function
-        Protected Sub MoveConductorPaddings(switchboard As SourceToSupply(Of SourceType, ContainerType))
-            _check_undo()
-            ' The target's padding is replaced with the dictionary returned by
-            ' _copy_conductor_padding_dictionary.
-            switchboard._conductor_padding = _copy_conductor_padding_dictionary()
-        End Sub
-
-        Protected Overrides Sub _ReorientateDependent(who As Primitives.CircuitOM, index As UInteger)
-            ' Dependents are not reoriented while the supply is changing.
-            If _changing_supply = False Then
-                MyBase._ReorientateDependent(who, index)
-            End If
-        End Sub
         Protected Overrides Sub _general_description_internal()
             _check_undo()
             MyBase._general_description_internal()
@@ -350,7 +328,7 @@ Namespace Layouts
         ''' Every slot holding _old_supply is replaced, not just the first. The layout manager and
         ''' the active supply are redirected when they point to it.
         ''' </summary>
-        Protected Sub _reset_supply_information(_old_supply As Primitives.CircuitOM, _new_supply As Primitives.CircuitOM, Optional _old_index As Integer = -1, Optional _new_index As Integer = -1)
+        Protected Sub _reset_supply_information(_old_supply As Primitives.CircuitOM, _new_supply As Primitives.CircuitOM, Optional _old_index As Integer = -1, Optional _new_index As Integer = -1) Implements Primitives.SwitchBoardOM._reset_supply_information
             'This is the case when the supplies are replaces 
             _check_undo()
             'Find the circuits with the same reference an d replace by the new one
@@ -372,12 +350,6 @@ Namespace Layouts
         End Sub
         Private Sub SwitchBoardOM_reset_supply_information(_old_supply As Primitives.CircuitOM, _new_supply As Primitives.CircuitOM, _old_index As Integer, _new_index As Integer) Implements Primitives.SwitchBoardOM._reset_supply_information
             Me._reset_supply_information(_old_supply, _new_supply, _old_index, _new_index)
-        End Sub
-        Protected Sub _reset_supply_information_for_change_of_shape(_old_supply As Primitives.CircuitOM, _new_supply As Primitives.CircuitOM, _old_index As Integer, _new_index As Integer)
-            _reset_supply_information(_old_supply, _new_supply, _old_index, _new_index)
-            ' After a shape change the board always ends with no active supply, even if the old
-            ' supply was active.
-            _active_supply._val = Nothing
         End Sub
         Private Sub SwitchBoardOM_reset_supply_information_for_change_of_shape(_old_supply As Primitives.CircuitOM, _new_supply As Primitives.CircuitOM, _old_index As Integer, _new_index As Integer) Implements Primitives.SwitchBoardOM._reset_supply_information_for_change_of_shape
             Me._reset_supply_information_for_change_of_shape(_old_supply, _new_supply, _old_index, _new_index)
@@ -438,62 +410,6 @@ Namespace Layouts
         End Sub
         Public Sub MoveElements(ByVal switchboard As Primitives.LayoutOM)
             switchboard._reset_downstream_group(Me)
-        End Sub
-        ''' <summary>
-        ''' DisableLayout and EnableLayout are paired through _id. _changing_active_supply stays
-        ''' True for the whole swap, so the root can tell this removal is part of a supply change.
-        ''' </summary>
-        Protected Sub _deactivate_supply(_supply As Primitives.LayoutOM, _other_board As SourceToSupply(Of SourceType, ContainerType))
-            _check_undo()
-            Dim _root As RootContainer = _obtain_root_container()
-            Dim _id As Guid = _root.DisableLayout
-            _root._changing_active_supply = True
-            _root.TreeView.RaiseNeedsRemoval(TreeNode)
-
-
-            ' _self_removal is True only while this board is removed from the supply and the
-            ' active flags are swapped.
-            _self_removal = True
-            'First remove the switchboareds... So that the databases does not ask for reorganization
-
-            If _supply IsNot Nothing Then
-                _supply.Remove(Me, False, False)
-            End If
-            ' The other board becomes active before this one is deactivated. Each board forces
-            ' undo history before its flag changes, so both flag changes are recorded.
-            _other_board._force_undo_history()
-            _other_board._active_switchboard = True
-
-            _force_undo_history()
-            _active_switchboard = False
-
-            _self_removal = False
-            If _supply IsNot Nothing Then
-                _supply.AfterModification()
-            End If
-            _root.EnableLayout(_id)
-            _root._changing_active_supply = False
-        End Sub
-        ''' <summary>
-        ''' Only the layout manager's group is affected. This board's supply figures are added along
-        ''' with it.
-        ''' </summary>
-        Public Overrides Sub AddFigureToGroup(ByVal group As Primitives.LayoutOM)
-            If group Is _layout_manager._val Then
-                _check_undo_vdgroup()
-                MyBase.AddFigureToGroup(group)
-                _add_supplies_figures_above(group)
-            End If
-        End Sub
-        ''' <summary>
-        ''' Mirrors AddFigureToGroup. Nothing happens for any group other than the layout manager.
-        ''' </summary>
-        Public Overrides Sub RemoveFigureToGroup(ByVal group As Primitives.LayoutOM)
-            If group Is _layout_manager._val Then
-                _check_undo_vdgroup()
-                MyBase.RemoveFigureToGroup(group)
-                _remove_supplies_figures_above(group)
-            End If
         End Sub
 
         Public Overridable Sub _add_supplies_figures_above(ByVal group As Primitives.GroupOM)

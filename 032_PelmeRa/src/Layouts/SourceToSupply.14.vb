@@ -6,7 +6,6 @@ Imports PelmeRa.SwitchboardCore
 Imports PelmeRa.VDFTypes
 
 Namespace Layouts
-<Serializable> _
 Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
  Inherits BaseExtensionBoard(Of SourceType, ContainerType)
  Implements SwitchBoardOM
@@ -23,9 +22,6 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
    position = CInt(position - CObj(_parent).Atoms.HalfLength)
   End If
   manager.Internal._remove_extension_cable(position, side)
- End Sub
-
- Protected Overrides Sub _post_increase_ways(_node As DistributionBoard, _old_ways_value As Integer, _new_ways_value As Integer)
  End Sub
 
  Protected Sub _make_layout_manager_internal(_supply As GroupOM, _from_index As UInteger, _supply_index As UInteger)
@@ -53,11 +49,6 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
  Private Sub _trace_layout_manager_event(what As String, _supply As Object)
  End Sub
 
- Protected Sub _make_layout_manager(_supply As GroupOM, _from_index As UInteger, _supply_index As UInteger) Implements SwitchBoardOM._make_layout_manager
-  _check_undo()
-  _make_layout_manager_internal(_supply, _from_index, _supply_index)
- End Sub
-
  Protected Sub _change_layout_manager(_supply As GroupOM, _from_index As UInteger, _supply_index As UInteger) Implements SwitchBoardOM._change_layout_manager
   _check_undo()
   ' This must run before the removal below, because that removal resets
@@ -72,7 +63,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
  ''' Returns True only when layout was actually handed to the active supply. Every early exit leaves
  ''' the current manager unchanged.
  ''' </summary>
- Public Function _lay_out_by_feeding_supply() As Boolean
+ Public Function _lay_out_by_feeding_supply() As Boolean Implements Primitives.SwitchBoardOM._lay_out_by_feeding_supply
   Dim result As Boolean
   If IsCoupled OrElse _layout_manager Is Nothing OrElse _layout_manager._val Is Nothing Then
    result = False
@@ -173,7 +164,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
  ''' Each coupled neighbour has its padding and supply information re-pointed from the old supply to
  ''' this board. The -1 arguments pass no indices.
  ''' </summary>
- Public Overrides Sub _reset_downstream_group(_old_supply As LayoutOM)
+ Public Overrides Sub _reset_downstream_group(_old_supply As LayoutOM) Implements SwitchBoardOM._reset_downstream_group
   MyBase._reset_downstream_group(_old_supply)
   If _next_switchboard._val IsNot Nothing Then
    Dim nextBoard As SwitchBoardOM = _get_active_next()
@@ -202,70 +193,11 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
   Return key
  End Function
 
- Protected Sub _remove_layout_manager() Implements SwitchBoardOM._remove_layout_manager
-  If _layout_manager._val IsNot Nothing Then
-   ' The manager is captured first because the removal clears _layout_manager._val.
-   Dim manager As LayoutOM = _layout_manager._val
-   _remove_as_layout_manager(_layout_manager._val, True)
-   manager.Update()
-  End If
- End Sub
-
- Protected Sub _remove_from_left_and_right()
-  Dim previousBoard As SwitchBoardOM = _get_active_previous()
-  Dim nextBoard As SwitchBoardOM = _get_active_next()
-  ' Neighbours tied to this board by supply in either direction stay linked. Only plain
-  ' side-by-side links are dropped.
-  If previousBoard IsNot Nothing AndAlso previousBoard.ActiveSupply IsNot Me AndAlso ActiveSupply IsNot previousBoard Then
-   previousBoard._remove_next_switchboard(False)
-  End If
-  If nextBoard IsNot Nothing AndAlso nextBoard.ActiveSupply IsNot Me AndAlso ActiveSupply IsNot nextBoard Then
-   nextBoard._remove_previous_switchboard()
-  End If
- End Sub
-
- Public ReadOnly Property _removing_coupled_switchboard As SwitchBoardOM
+ Public ReadOnly Property _removing_coupled_switchboard As SwitchBoardOM Implements Primitives.SwitchBoardOM._removing_coupled_switchboard
   Get
    Return __removing_coupled_switchboard
   End Get
  End Property
-
- ''' <summary>
- ''' The coupled board being removed is exposed through _removing_coupled_switchboard while the base
- ''' removal runs, and cleared afterwards.
- ''' </summary>
- Protected Overrides Sub _remove_internal([where] As CircuitOM, _dispose As Boolean, Optional _index As Object = Nothing)
-  Dim root As RootContainer = _obtain_root_container()
-  If [where] Is _get_active_next() OrElse [where] Is _get_active_previous() Then
-   __removing_coupled_switchboard = CType([where], SwitchBoardOM)
-  End If
-  ' While the root is changing the active supply, previous and next links are left in place.
-  ' _activate_supply sets this flag for the duration of its work.
-  If Not root._changing_active_supply Then
-   _check_undo()
-   Dim previousBoard As SwitchBoardOM = _get_active_previous()
-   Dim nextBoard As SwitchBoardOM = _get_active_next()
-   If [where] Is previousBoard Then
-    _remove_previous_switchboard_internal()
-   ElseIf [where] Is nextBoard Then
-    _remove_next_switchboard_internal(False)
-   End If
-  End If
-  MyBase._remove_internal([where], _dispose, _index)
-  __removing_coupled_switchboard = Nothing
- End Sub
-
- Public Overrides Sub Cleanup(group As LayoutOM)
-  _check_undo()
-  MyBase.Cleanup(group)
-  If Swapped Then
-   _dispose_of_layout_manager()
-   ' The from-index is looked up while the active supply slot is still populated.
-   _remove_to_supply_sbs(group, CUInt(_supplies_indices(_switchboards.IndexOf(Me))))
-   _active_supply._val = Nothing
-   _supplies.NoQ(CUInt(_active_supply_index._val))
-  End If
- End Sub
 
  Protected Sub _make_supply_nodes_occupied(u As UInteger)
   Dim supply As CircuitOM = _supplies.Item(u)
@@ -393,35 +325,11 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
   End If
  End Sub
 
- ''' <summary>
- ''' Counts the non-empty atoms before _object. For example, with atoms [A, Nothing, B, C] and
- ''' _object C, the result is 2. If _object is absent, all non-empty atoms are counted. If _object
- ''' is Nothing, counting stops at the first empty atom.
- ''' </summary>
- Public Overrides Function _find_node_index_from_real_index(idx As UInteger, Optional _object As CircuitOM = Nothing) As UInteger
-  Dim count As UInteger = 0UI
-  Dim atom As CircuitOM
-  For position As Integer = 0 To CInt(Atoms.Length - 1)
-   atom = Atoms.Item(CUInt(position))
-   If atom Is _object Then
-    Exit For
-   End If
-   If atom IsNot Nothing Then
-    count += 1
-   End If
-  Next
-  Return count
- End Function
-
  Protected Overrides Sub _recreate_tree_node_collection()
  End Sub
 
- Public Overrides Function Reterminal(Optional _source As LayoutOM = Nothing, Optional ByRef index As UInteger = 0UI) As Global.MiviTro.Geometry.gPoint
+ Public Overrides Function Reterminal(Optional _source As LayoutOM = Nothing, Optional ByRef index As UInteger = 0UI) As Global.MiviTro.Geometry.gPoint Implements Primitives.CircuitOM.Reterminal
   Return Terminal(_source, index)
- End Function
-
- Protected Function _index_from_switchboard() As Integer
-  Return ActiveSwitchboard.Switchboards.IndexOf(Me)
  End Function
 
  ''' <summary>
@@ -443,7 +351,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
  ''' <summary>
  ''' Every slot holding this supply loses its conductor, not just the first one.
  ''' </summary>
- Public Sub RemoveConductorsForSupply(_supply As CircuitOM)
+ Public Sub RemoveConductorsForSupply(_supply As CircuitOM) Implements Primitives.SwitchBoardOM.RemoveConductorsForSupply
   For slot As Integer = 0 To CInt(_supplies.Length - 1)
    _check_undo()
    If _supplies.Item(CUInt(slot)) Is _supply Then
@@ -455,7 +363,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
  ''' <summary>
  ''' Returns -1 when this board is not listed, or when its position has no recorded index.
  ''' </summary>
- Public Function FromIndex() As Integer
+ Public Function FromIndex() As Integer Implements Primitives.SwitchBoardOM.FromIndex
   Dim result As Integer
   Dim position As Integer = _switchboards.IndexOf(Me)
   If position >= 0 AndAlso position < _supplies_indices.Length Then
@@ -466,40 +374,11 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
   Return result
  End Function
 
- Public ReadOnly Property SuppliesIndexes(_u As UInteger) As Integer
+ Public ReadOnly Property SuppliesIndexes(_u As UInteger) As Integer Implements SwitchBoardOM.SuppliesIndexes
   Get
    Return CInt(_supplies_indices(CInt(_u)))
   End Get
  End Property
-
- ''' <summary>
- ''' The live array is returned, so writes to it change this board's indices.
- ''' </summary>
- Public ReadOnly Property SuppliesIndexesArray As Object()
-  Get
-   Return _supplies_indices
-  End Get
- End Property
-
- ''' <summary>
- ''' Only the central switchboard runs the base padding adjustment. Other boards forward the call to
- ''' it.
- ''' </summary>
- Public Overrides Sub _padding_adjustment_handler()
-  If _is_central Then
-   MyBase._padding_adjustment_handler()
-   Return
-  End If
-  _obtain_central_switchboard()._padding_adjustment_handler()
- End Sub
-
- Public Function _get_previous_switchboard() As SwitchBoardOM Implements SwitchBoardOM._get_previous_switchboard
-  Return _get_active_previous()
- End Function
-
- Public Function _get_next_switchboard() As SwitchBoardOM Implements SwitchBoardOM._get_next_switchboard
-  Return _get_active_next()
- End Function
 #End Region
 
 #Region "RedefinedPrivateSharedMethods"

@@ -1,7 +1,7 @@
 #If VDRAW_NOARCH = "vdNet48" OrElse VDRAW_NOARCH = "vdNetCore" Then
 #Region "Imports"
 Imports ElectricalOM.AbstractsOM
-Imports Algo
+Imports PelmeRa.Layouts.Algo
 Imports ElectricalOM.Elements
 Imports System.ComponentModel
 Imports ElectricalOM.Groups

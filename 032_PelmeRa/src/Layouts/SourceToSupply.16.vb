@@ -8,7 +8,6 @@ Namespace Layouts
     ''' <summary>
     ''' A source to supply with extensions
     ''' </summary>
-    <Serializable> _
     Partial Public Class SourceToSupply(Of SourceType As {Class, PelmeRa.Primitives.FeederOM, New}, _
                                              ContainerType As {New, Groups.BasicContainer(Of PelmeRa.Primitives.CircuitOM)})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
@@ -28,7 +27,7 @@ Namespace Layouts
             Me._virtual_connect_handlers()
             _undo_active = myundoactive
         End Sub
-        Public Overrides Sub LayoutDependentReceiver(_r As Algo.Relative)
+        Public Overrides Sub LayoutDependentReceiver(_r As Algo.Relative) Implements Primitives.CircuitOM.LayoutDependentReceiver
         End Sub
         Protected Overrides Sub Resize(u As UInteger, _container As Groups.Container(Of Primitives.CircuitOM))
             _check_undo()
@@ -40,44 +39,10 @@ Namespace Layouts
         Protected Overridable Sub _resize_side_two_internal(u As UInteger)
             Me.Internal._resize(u, VDFTypes.FeederSide.Two)
         End Sub
-        Protected Overridable Sub _resize_side_two()
-            If Not _supplies Is Nothing And Not _SwitchBoards Is Nothing Then
-                ' This is the slot count, empty slots included. Every other board in _SwitchBoards
-                ' is resized to the same count, so side two stays in step across the coupled
-                ' boards.
-                Dim No As UInteger = _supplies.Length
-                _resize_side_two_internal(No)
-                For Each item As SourceToSupply(Of SourceType, ContainerType) In _SwitchBoards
-                    If Not item Is Me Then
-                        item._resize_side_two_internal(No)
-                    End If
-                Next
-            End If
-        End Sub
 
-        Protected Overrides Sub _resize_graphic_extended()
+        Protected Overrides Sub _resize_graphic_extended() Implements Primitives.LayoutOM._resize_graphic_extended
             MyBase._resize_graphic_extended()
             _resize_side_two()
-        End Sub
-        Protected Sub _clear_from_supplies(_former_supplies As Bag(Of Primitives.LayoutOM))
-            Me._obtain_tree_view()
-            Dim item As Primitives.LayoutOM
-            Dim b2 As Primitives.CircuitOM
-            Dim c As UInteger
-            ' _supplies_indices runs in parallel with _supplies, so slot i's connection index is
-            ' c. Nodes are always released. Switchboard links and devices are removed only under
-            ' normal disposal.
-            For i As Integer = 0 To _Supplies.Length - 1
-                item = _supplies(i)
-                If item IsNot Nothing Then
-                    b2 = item
-                    _former_supplies.Add(b2)
-                    c = _supplies_indices(i)
-                    If Not __disable_normal_disposal Then _remove_to_supply_sbs(item, c)
-                    _remove_to_supply_nodes(item)
-                    If Not __disable_normal_disposal Then item.RemoveAllDevices(item._internal_index(c), [Phase], item._side(c))
-                End If
-            Next
         End Sub
         Protected Sub _clear_root_container_from_supplies()
             Dim item As Primitives.LayoutOM
@@ -104,12 +69,6 @@ Namespace Layouts
                 End If
             Next
 
-        End Sub
-        Protected Sub _dispose_of_layout_manager()
-            If _layout_manager._val IsNot Nothing Then
-                Dim mng As Layouts.LayoutManager = _layout_manager._val
-                _remove_as_layout_manager(_layout_manager._val, True)
-            End If
         End Sub
         Protected Sub _remove_all_references_previous()
             Dim rt As RootContainer = Me._obtain_root_container
@@ -165,7 +124,7 @@ Namespace Layouts
                 End If
             Next
         End Sub
-        Public Overrides Sub _preconnection()
+        Public Overrides Sub _preconnection() Implements Primitives.GroupOM._preconnection
             Me._dispose_of_layout_manager()
             Me._active_supply._val = Nothing
             ' A negative index is clamped, so -1 becomes 0 and slot 0 is cleared.
@@ -178,17 +137,9 @@ Namespace Layouts
         ''' reshaping of former supplies. Nodes are still released and left and right are still
         ''' detached.
         ''' </summary>
-        Public WriteOnly Property _disable_normal_disposal As Boolean
+        Public WriteOnly Property _disable_normal_disposal As Boolean Implements Primitives.SwitchBoardOM._disable_normal_disposal
             Set(value As Boolean)
                 __disable_normal_disposal = value
-            End Set
-        End Property
-        Public Overrides Property Orphaned As Boolean
-            Get
-                Return _Orphaned
-            End Get
-            Set(value As Boolean)
-                MyBase.Orphaned = value
             End Set
         End Property
         Public Overrides Sub Dispose()
@@ -212,7 +163,7 @@ Namespace Layouts
                 _treat_former_supplies(_former_supplies)
             End If
         End Sub
-        Public Overrides Sub _install_protective_device_cpd(node As element, index As UInteger, Optional lindex As Object = Nothing, Optional _label_properties As VDFTypes.LabelProperties = Nothing)
+        Public Overrides Sub _install_protective_device_cpd(node As element, index As UInteger, Optional lindex As Object = Nothing, Optional _label_properties As VDFTypes.LabelProperties = Nothing) Implements Primitives.LayoutOM._install_protective_device_cpd
             ' Returns before any undo step or device creation when the node does not use a CPD.
             If node.useCPD = False Then Exit Sub
             _check_undo()
@@ -227,7 +178,7 @@ Namespace Layouts
             End If
 
         End Sub
-        Public Overrides Sub _install_protective_device_rcd(node As element, index As UInteger, Optional lindex As Object = Nothing, Optional _label_properties As VDFTypes.LabelProperties = Nothing)
+        Public Overrides Sub _install_protective_device_rcd(node As element, index As UInteger, Optional lindex As Object = Nothing, Optional _label_properties As VDFTypes.LabelProperties = Nothing) Implements Primitives.LayoutOM._install_protective_device_rcd
             ' Returns before any undo step or device creation when the node does not use an RCD.
             If node.use_rcd = False Then Exit Sub
             _check_undo()
@@ -253,7 +204,7 @@ Namespace Layouts
             _check_undo()
             Me.RemoveRCD(index, lindex, _label_properties)
         End Sub
-        Protected Sub _handle_coupled_incomer_isolator(Optional _incomer_description_isolator As String = Nothing) Implements Primitives.SwitchBoardOM._handle_coupled_incomer_isolator
+        Protected Sub _handle_coupled_incomer_isolator(Optional _incomer_description_isolator As String = Nothing) Implements Primitives.SwitchBoardOM._handle_coupled_incomer_isolator, Primitives.SwitchBoardOM._handle_coupled_incomer_isolator
             _check_undo()
             Dim img As DistributionBoard = Me.TreeNode
             Dim rmdelegate As _device_removal_delegate

@@ -8,7 +8,7 @@ Imports PelmeRa.VDFTypes
 #End Region
 
 Namespace Layouts
-    <Serializable()>
+    
     Partial Public Class SourceToSupply(Of SourceType As {FeederOM, Class, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM
@@ -132,36 +132,6 @@ Namespace Layouts
             End If
             _have_placement()
         End Sub
-        Protected Sub _IncomerEarthHandler()
-            _check_undo()
-            Dim a, b As SwitchBoardOM
-            ' A supply is handled only when it is present and a switchboard exists at the same
-            ' index. The length check comes before the AndAlso, so the switchboard array is never
-            ' indexed out of range.
-            For i As Integer = 0 To _supplies.Length - 1
-                If _supplies.ActualStore(i) IsNot Nothing And i < _switchboards.Length AndAlso _switchboards(CUInt(i)) IsNot Nothing Then
-                    Source.IncomerEarthHandler(_switchboards(CUInt(i)).TreeNode, i)
-                    ' After the source changes the incomer devices, the connection at position 0
-                    ' on feeder side Two is reset for that index.
-                    _reset_external_connection(Internal, CUInt(i), 0, VDFTypes.FeederSide.Two)
-                End If
-            Next
-            a = _get_active_next()
-            b = _get_active_previous()
-            If TypeOf TreeNode Is DistributionBoard Then
-                ' The coupled device is placed on the side matching the active supply. After is
-                ' used when the active supply is the next neighbour, Before when it is the
-                ' previous one. Neither neighbour means no coupled change.
-                If ActiveSupply Is a Then
-                    _handle_coupled_incomer_earth(CType(TreeNode, DistributionBoard), Nothing, Nothing, CoupledSide.After, True)
-                ElseIf ActiveSupply Is b Then
-                    _handle_coupled_incomer_earth(CType(TreeNode, DistributionBoard), Nothing, Nothing, CoupledSide.Before, True)
-                End If
-            End If
-            ' The internal container is updated before this board's own Update.
-            Internal.Update()
-            [Update]()
-        End Sub
 #End Region
 
         'Managers
@@ -172,7 +142,7 @@ Namespace Layouts
         ''' mode or request a full layout otherwise. The other public handlers follow the same
         ''' order.
         ''' </summary>
-        Sub IncomerEarthHandler()
+        Sub IncomerEarthHandler() Implements SwitchBoardOM.IncomerEarthHandler
             _check_undo()
             Me._IncomerEarthHandler()
             Me._replace_supplies(True, False)
@@ -182,31 +152,12 @@ Namespace Layouts
                 Me.RaiseNeedLayout()
             End If
         End Sub
-        Protected Sub _install_incomer_isolator_under_supplies()
-            For i As Integer = 0 To _supplies.Length - 1
-                If _supplies.ActualStore(i) IsNot Nothing And i < _switchboards.Length AndAlso _switchboards(CUInt(i)) IsNot Nothing Then
-                    Source.IncomerIsolatorHandler(_switchboards(CUInt(i)).TreeNode, i)
-                    _reset_external_connection(Internal, CUInt(i), 0, VDFTypes.FeederSide.Two)
-                End If
-            Next
-        End Sub
-        Protected Sub _IncomerIsolatorHandler()
-            _check_undo()
-            _install_incomer_isolator_under_supplies()
-            ' The coupled isolator is handled only when the active supply is a neighbour and the
-            ' tree node is a DistributionBoard.
-            If ActiveSupply Is _get_active_next() OrElse ActiveSupply Is _get_active_previous() Then
-                If TypeOf TreeNode Is DistributionBoard Then _handle_coupled_incomer_isolator(Nothing)
-            End If
-            Internal.Update()
-            [Update]()
-        End Sub
 
         Protected Sub _incomer_isolator_handler_internal()
             _check_undo()
             _IncomerIsolatorHandler()
         End Sub
-        Sub IncomerIsolatorHandler()
+        Sub IncomerIsolatorHandler() Implements SwitchBoardOM.IncomerIsolatorHandler
             _check_undo()
             Me._incomer_isolator_handler_internal()
             Me._replace_supplies(True, False)
@@ -216,29 +167,7 @@ Namespace Layouts
                 Me.RaiseNeedLayout()
             End If
         End Sub
-
-        Protected Sub _IncomerSCHandler()
-            _check_undo()
-            Dim a, b As SwitchBoardOM
-            For i As Integer = 0 To _supplies.Length - 1
-                If _supplies.ActualStore(i) IsNot Nothing And i < _switchboards.Length AndAlso _switchboards(CUInt(i)) IsNot Nothing Then
-                    Source.IncomerSCHandler(_switchboards(CUInt(i)).TreeNode, i)
-                    _reset_external_connection(Internal, CUInt(i), 0, VDFTypes.FeederSide.Two)
-                End If
-            Next
-            a = _get_active_next()
-            b = _get_active_previous()
-            If TypeOf TreeNode Is DistributionBoard Then
-                If ActiveSupply Is a Then
-                    _handle_coupled_incomer_sc(CType(TreeNode, DistributionBoard), Nothing, Nothing, CoupledSide.After, True)
-                ElseIf ActiveSupply Is b Then
-                    _handle_coupled_incomer_sc(CType(TreeNode, DistributionBoard), Nothing, Nothing, CoupledSide.Before, True)
-                End If
-            End If
-            Internal.Update()
-            [Update]()
-        End Sub
-        Sub IncomerSCHandler()
+        Sub IncomerSCHandler() Implements SwitchBoardOM.IncomerSCHandler
             _check_undo()
             Me._IncomerSCHandler()
             Me._replace_supplies(True, False)
@@ -262,7 +191,7 @@ Namespace Layouts
             Internal.Update()
             [Update]()
         End Sub
-        Sub IncomerSPDHandler()
+        Sub IncomerSPDHandler() Implements Primitives.SwitchBoardOM.IncomerSPDHandler
             _check_undo()
             Me._IncomerSPDHandler()
             Me._replace_supplies(True, False)
@@ -286,7 +215,7 @@ Namespace Layouts
             Internal.Update()
             [Update]()
         End Sub
-        Sub IncomerGEMCReaderHandler()
+        Sub IncomerGEMCReaderHandler() Implements Primitives.SwitchBoardOM.IncomerGEMCReaderHandler
             _check_undo()
             Me._IncomerGEMCReaderHandler()
             Me._replace_supplies(True, False)
@@ -295,22 +224,6 @@ Namespace Layouts
             Else
                 Me.RaiseNeedLayout()
             End If
-        End Sub
-
-
-        ''' <summary>
-        ''' Unlike the other incomer handlers, this has no coupled-side step.
-        ''' </summary>
-        Protected Sub _IncomerConductorHandler()
-            _check_undo()
-            For i As Integer = 0 To _supplies.Length - 1
-                If _supplies.ActualStore(i) IsNot Nothing And i < _switchboards.Length AndAlso _switchboards(CUInt(i)) IsNot Nothing Then
-                    Source.IncomerConductorHandler(_switchboards(CUInt(i)).TreeNode, i)
-                    _reset_external_connection(Internal, CUInt(i), 0, VDFTypes.FeederSide.Two)
-                End If
-            Next
-            Internal.Update()
-            [Update]()
         End Sub
         ''' <summary>
         ''' This entry neither replaces supplies nor raises a redraw or layout.
@@ -339,7 +252,7 @@ Namespace Layouts
         ''' IsValidIndex(index)=true
         ''' A PRECONDITION IS THAT THE DEVICE TO INSTALL IS NOT ALREADY INSTALLED!!!
         ''' </remarks>
-        Public Overridable Overloads Sub InstallCPD(ByVal device As Device, ByVal index As Integer)
+        Public Overridable Overloads Sub InstallCPD(ByVal device As Device, ByVal index As Integer) Implements SwitchBoardOM.InstallCPD
             _check_undo()
             ' CUInt throws OverflowException for a negative index. Devices on supplies always go
             ' to feeder side One at position 0.
@@ -358,7 +271,7 @@ Namespace Layouts
         ''' IsValidIndex(index)=true  
         ''' A PRECONDITION IS THAT THE DEVICE TO INSTALL IS NOT ALREADY INSTALLED!!!
         ''' </remarks>
-        Public Overridable Overloads Sub InstallRCD(ByVal device As Device, ByVal index As Integer)
+        Public Overridable Overloads Sub InstallRCD(ByVal device As Device, ByVal index As Integer) Implements SwitchBoardOM.InstallRCD
             _check_undo()
             MyBase.InstallRCD(device, CUInt(index), VDFTypes.FeederSide.One, 0)
         End Sub
@@ -367,26 +280,6 @@ Namespace Layouts
             _check_undo()
             ' index is passed as Integer here, unlike the CPD and RCD overloads.
             MyBase.InstallGEMCReader(device, index, VDFTypes.FeederSide.One, 0)
-        End Sub
-        Public Overridable Sub InstallExternalDevice(device As Device, index As Integer)
-            _check_undo()
-            _InstallExternalDevice(device, index)
-        End Sub
-        Public Overridable Sub InstallDeviceAt(device As Device, index As Integer, lindex As UInteger)
-            _check_undo()
-            _InstallDeviceAt(device, index, lindex)
-        End Sub
-        Public Overridable Sub InstallExternalDeviceAt(device As Device, index As Integer, lindex As UInteger)
-            _check_undo()
-            _InstallExternalDeviceAt(device, index, lindex)
-        End Sub
-        Public Overridable Sub RemoveDeviceAt(index As Integer, lindex As UInteger)
-            _check_undo()
-            _RemoveDeviceAt(index, lindex)
-        End Sub
-        Public Overridable Sub RemoveExternalDeviceAt(index As Integer, lindex As UInteger)
-            _check_undo()
-            _RemoveExternalDeviceAt(index, lindex)
         End Sub
         ''' <summary>
         ''' lindex and _label_properties return the removed device's slot and label settings.

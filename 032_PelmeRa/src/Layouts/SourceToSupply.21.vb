@@ -12,8 +12,8 @@ Imports ElectricalOMCommon
 Namespace Layouts
 
 
-	<System.Serializable()>
-	Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {New, BasicContainer(Of CircuitOM)})
+	
+	Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {New, BasicContainer(Of CircuitOM)})
 		Inherits BaseExtensionBoard(Of SourceType, ContainerType)
 		Implements Global.PelmeRa.Primitives.SwitchBoardOM
 
@@ -56,21 +56,6 @@ Namespace Layouts
 			Next
 			Return Nothing
 		End Function
-
-		''' <summary>
-		''' Removes every entry equal to _supply, one per call. After each removal the array has
-		''' shifted, so the loop stops and the method recurses to scan again from the start. It ends
-		''' when no entry matches, and does nothing if none matches at the outset.
-		''' </summary>
-		Protected Sub _inactive_supply_disposal_pre_op_internal(ByVal _supply As Global.PelmeRa.Primitives.LayoutOM)
-			For _i As Integer = 0 To _supplies.Length - 1
-				If _supplies(_i) Is _supply Then
-					_remove_supply_pre_op(_i)
-					_inactive_supply_disposal_pre_op_internal(_supply)
-					Exit For
-				End If
-			Next
-		End Sub
 
 		''' <summary>
 		''' Skipped once disposal has begun. The undo check runs before any entry is removed, and
@@ -119,7 +104,7 @@ Namespace Layouts
 		''' A closed switch continues to the next board, unless that board is currently removing
 		''' this one, which would walk back into the board being uncoupled.
 		''' </summary>
-		Protected Sub _traverse_switchboards() Implements Global.PelmeRa.Primitives.SwitchBoardOM._traverse_switchboards
+		Protected Sub _traverse_switchboards() Implements Global.PelmeRa.Primitives.SwitchBoardOM._traverse_switchboards, Primitives.SwitchBoardOM._traverse_switchboards
 			Dim _next_switchboard = CType(_get_active_next(), Global.PelmeRa.Primitives.SwitchBoardOM)
 			If _next_switchboard IsNot Nothing Then
 				If _switch_open() Then
@@ -147,9 +132,6 @@ Namespace Layouts
 		End Sub
 #End Region
 
-		Public Overrides Sub _remove_as_supply_to_downstream_switchboards()
-			MyBase._remove_as_supply_to_downstream_switchboards()
-		End Sub
 
 		''' <summary>
 		''' Only leveled supplies with at least one level are included. An empty supply list gives
@@ -166,7 +148,7 @@ Namespace Layouts
 			Return _leveled_list
 		End Function
 
-		Public Function _has_leveled_supply_internal() As Boolean
+		Public Function _has_leveled_supply_internal() As Boolean Implements SwitchBoardOM._has_leveled_supply_internal
 			For _i As Integer = 0 To _supplies.Length - 1
 				Dim _leveled As Global.PelmeRa.Primitives.LeveledOM = TryCast(_supplies(_i), Global.PelmeRa.Primitives.LeveledOM)
 				If _leveled IsNot Nothing AndAlso _leveled.NumberOfLevels > 0 Then
@@ -204,19 +186,13 @@ Namespace Layouts
 			Return _has_leveled
 		End Function
 
-		Public Function _has_leveled_supply() As Boolean Implements Global.PelmeRa.Primitives.SwitchBoardOM._has_leveled_supply
-			' Left is inclusive and right is exclusive, so this board's own supplies are checked
-			' exactly once.
-			Return _has_leveled_supply_from_left(True) OrElse _has_leveled_supply_from_right(False)
-		End Function
-
 		''' <summary>
 		''' The _going_downstream_for_layout_management flag guards against re-entry. If groups or
 		''' coupled boards lead back to this board, the nested call returns False instead of
 		''' recursing forever. The loop does not stop at the first match, so every position is still
 		''' visited.
 		''' </summary>
-		Public Overridable Function _downstream_for_layout_management(ByVal _circuit As Global.PelmeRa.Primitives.CircuitOM) As Boolean
+		Public Overridable Function _downstream_for_layout_management(ByVal _circuit As Global.PelmeRa.Primitives.CircuitOM) As Boolean Implements SwitchBoardOM._downstream_for_layout_management
 			Dim _is_downstream As Boolean
 			If Not _going_downstream_for_layout_management Then
 				_going_downstream_for_layout_management = True

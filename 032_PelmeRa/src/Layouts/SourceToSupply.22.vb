@@ -12,7 +12,7 @@ Imports PelmeRa.VDFTypes
 
 Namespace Layouts
 
-  <Serializable()>
+  
   Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {New, BasicContainer(Of CircuitOM)})
     Inherits BaseExtensionBoard(Of SourceType, ContainerType)
 
@@ -24,7 +24,7 @@ Namespace Layouts
     ''' Records the order of the non-Nothing supply slots before and after one supply moves a single
     ''' place.
     ''' </summary>
-    Protected Class SuppliesOrderingInformation
+    Partial Protected Class SuppliesOrderingInformation
 
       Public ReadOnly _from_order As UInteger()
 
@@ -64,34 +64,9 @@ Namespace Layouts
 
     End Class
 
-    Public Class VerticalComparer
+    Partial Public Class VerticalComparer
 
       Implements IComparer(Of UInteger)
-
-      Sub New(ByVal switchboard As SourceToSupply(Of SourceType, ContainerType))
-        _switchboard = switchboard
-      End Sub
-
-      ''' <summary>
-      ''' Orders slots by the y of their way, ascending. Equal y gives 0, so their relative order is
-      ''' left to the sort.
-      ''' </summary>
-      Public Overridable Function Compare(x As UInteger, y As UInteger) As Integer Implements IComparer(Of UInteger).Compare
-
-        Dim x_way = _switchboard._way_from_supply_index(x)
-        Dim y_way = _switchboard._way_from_supply_index(y)
-
-        Dim lx = x_way.y
-        Dim ly = y_way.y
-
-        If (lx > ly) Then
-          Return 1
-        ElseIf (lx < ly) Then
-          Return -1
-        Else
-          Return 0
-        End If
-      End Function
       ''' <summary>
       ''' The switchboards that will work with.
       ''' </summary>
@@ -99,24 +74,9 @@ Namespace Layouts
 
     End Class
 
-    Public Class HorizontalComparer
+    Partial Public Class HorizontalComparer
 
       Implements IComparer(Of UInteger)
-
-      Sub New(ByVal switchboard As SourceToSupply(Of SourceType, ContainerType))
-        _switchboard = switchboard
-      End Sub
-
-      ''' <summary>
-      ''' Orders slots by the x of their way, ascending.
-      ''' </summary>
-      Public Overridable Function Compare(x As UInteger, y As UInteger) As Integer Implements IComparer(Of UInteger).Compare
-
-        Dim x_way = _switchboard._way_from_supply_index(x)
-        Dim y_way = _switchboard._way_from_supply_index(y)
-
-        Return x_way.x.CompareTo(y_way.x)
-      End Function
       ''' <summary>
       ''' The switchboards that will work with.
       ''' </summary>
@@ -124,7 +84,7 @@ Namespace Layouts
 
     End Class
 
-    Public Class SwitchboardFromIndexComparer
+    Partial Public Class SwitchboardFromIndexComparer
 
       Implements IComparer(Of UInteger)
 
@@ -147,38 +107,6 @@ Namespace Layouts
                                            _way_two As MiviTro.Geometry.gPoint) -1 * _way_one.y.CompareTo(_way_two.y)
         End If
       End Sub
-
-      Public Overridable Function Compare(x As UInteger, y As UInteger) As Integer Implements IComparer(Of UInteger).Compare
-
-        Dim x_supply = CType(_switchboard.Supplies(x), LayoutOM)
-        Dim y_supply = CType(_switchboard.Supplies(y), LayoutOM)
-
-        If (Not x_supply Is Nothing AndAlso
-            Not y_supply Is Nothing) Then
-          Try
-            If (Not x_supply Is y_supply) Then
-
-              ' Different supplies are ordered first by their foremost way towards the supply
-              ' side. Only a tie falls through to the ways of the two slots.
-              Dim l_ways_compare = _directional_comparer(_first_way_of(x_supply),
-                                                         _first_way_of(y_supply))
-              If (l_ways_compare <> 0) Then
-                Return l_ways_compare
-              End If
-            End If
-
-            Return _directional_comparer(_way_of(x), _way_of(y))
-          Catch
-
-            ' Any failure while looking up ways falls back to slot order, so Compare always
-            ' returns a result.
-            Return x.CompareTo(y)
-          End Try
-        End If
-
-        ' If either slot is Nothing, slots are ordered by index.
-        Return x.CompareTo(y)
-      End Function
 
       ''' <summary>
       ''' Maps a switchboard slot to the supply's own internal index and side before asking for its

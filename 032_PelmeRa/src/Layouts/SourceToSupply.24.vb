@@ -2,7 +2,6 @@ Imports MiviTro.Geometry
 Imports PelmeRa.Primitives
 
 Namespace Layouts
-    <Serializable> _
     Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {Groups.BasicContainer(Of CircuitOM), New}) : Inherits Layouts.BaseExtensionBoard(Of SourceType, ContainerType)
         Implements PelmeRa.Primitives.SwitchBoardOM
 
@@ -51,7 +50,7 @@ Namespace Layouts
         ''' colour of its child node. Slots missing a board or a supply are skipped. The list is
         ''' empty when nothing matches.
         ''' </summary>
-        Function getConnectedSuppliesColors() As List(Of ArrayList)
+        Function getConnectedSuppliesColors() As List(Of ArrayList) Implements Primitives.SwitchBoardOM.getConnectedSuppliesColors
 
             Dim coll As New List(Of ArrayList)
 
@@ -110,7 +109,7 @@ Namespace Layouts
         ''' index for that board, by a single source whose supply is hidden. The index is the
         ''' board's position in this board's list, and it is used on that board's own supplies.
         ''' </summary>
-        Public ReadOnly Property IsImediatedCouplingSection As Boolean
+        Public ReadOnly Property IsImediatedCouplingSection As Boolean Implements SwitchBoardOM.IsImediatedCouplingSection
             Get
                 Dim hasVsource As Boolean = False
                 If Me.IsCoupled Then
@@ -129,22 +128,10 @@ Namespace Layouts
         End Property
 
         ''' <summary>
-        ''' Untethers only when there is an effective group and the upstream db has at least one
-        ''' level.
-        ''' </summary>
-        Protected Overrides Sub _force_normal_layout_post_op()
-            Dim group As LayoutOM = _effective_group()
-            Dim leveled_om As LeveledOM = TryCast(_obtain_upstream_db(), LeveledOM)
-            If Not group Is Nothing AndAlso Not leveled_om Is Nothing AndAlso 0 < leveled_om.NumberOfLevels Then
-                _handle_untether_internal()
-            End If
-        End Sub
-
-        ''' <summary>
         ''' Whenever a layout manager exists, the active supply index is reset to 0, even if the
         ''' manager is not re-pointed.
         ''' </summary>
-        Public Sub CheckFixLayoutManager(Optional force As Boolean = False)
+        Public Sub CheckFixLayoutManager(Optional force As Boolean = False) Implements SwitchBoardOM.CheckFixLayoutManager
 
             If Not Me._layout_manager._val Is Nothing Then
 
@@ -253,19 +240,6 @@ Namespace Layouts
 
         End Sub
 
-
-        Public Function GetIsClosedSwitch(ByVal index As UInt32) As Boolean Implements Primitives.SwitchBoardOM.GetIsClosedSwitch
-
-            Return Me.Internal._find_switch_closed(index)
-
-        End Function
-
-        Public ReadOnly Property FormerIndexFromSupply As UInteger
-            Get
-                Return _former_index_from_supply
-            End Get
-        End Property
-
         ''' <summary>
         ''' The base handler runs first, then the supplies are replaced with the modified conductor.
         ''' </summary>
@@ -320,49 +294,6 @@ Namespace Layouts
 
             End If
         End Sub
-
-        ''' <summary>
-        ''' The active neighbour boards are the coupler links, so ways to them get this treatment.
-        ''' </summary>
-        Protected Overrides Function _exceptional_treatment_for_way(_circuit As CircuitOM)
-            Return _circuit Is Me._get_active_next Or _circuit Is Me._get_active_previous
-        End Function
-
-        Public Overrides Function _allow_change_to_way(_element As ElectricalOMCommon.element) As Boolean
-
-            Dim x As Object = _element.ExtendedTag
-
-            ' Ways tagged with an active neighbour board cannot be changed.
-            If x Is Me._get_active_next Or x Is Me._get_active_previous Then
-                _allow_change_to_way = False
-            Else
-                _allow_change_to_way = True
-            End If
-
-        End Function
-
-        Public Overrides ReadOnly Property Coupled() As Boolean
-            Get
-
-                ' Always False for this class. Coupling is reported through IsCoupled.
-                Coupled = False
-            End Get
-        End Property
-
-        ''' <summary>
-        ''' Marks the situation when a VChoose is in place
-        ''' </summary>
-        Public Overrides ReadOnly Property IsCoupled As Boolean
-            Get
-                ' Any exception while reading the coupling state counts as not coupled.
-                Try
-                    Return Me._coupled_after OrElse (Me._coupled_previously AndAlso Me.ActiveSwitchboard Is Me._switchboard_next._val) OrElse Me.ActiveSwitchboard Is Me._switchboard_previous._val OrElse (Me._coupled_previously OrElse
-                          Me._coupled_after AndAlso Me.ActiveSwitchboard Is Me._switchboard_previous._val) OrElse Me.ActiveSwitchboard Is Me._switchboard_next._val
-                Catch ex As Exception
-                    Return False
-                End Try
-            End Get
-        End Property
 
         ''' <summary>
         ''' Collects the boards coupled through closed couplers. It then follows ActiveSupply from
@@ -468,42 +399,12 @@ Namespace Layouts
         End Property
 
         ''' <summary>
-        ''' Bypasses the delegation and returns this board's own Internal.
-        ''' </summary>
-        Public ReadOnly Property InternalThis As Object
-            Get
-                Return MyBase.Internal
-            End Get
-        End Property
-
-        ''' <summary>
-        ''' Returns False when there is no previous board. The board itself never matches here.
-        ''' </summary>
-        Public Function _find_from_left(_switchboard As SwitchBoardOM) As Boolean
-            If Not Me._previous_switchboard._val Is Nothing Then
-                Dim previous As SwitchBoardOM = Me._get_active_previous
-                Return _switchboard Is previous OrElse previous._find_from_left(_switchboard)
-            End If
-        End Function
-
-        Public Function _find_from_right(_switchboard As SwitchBoardOM) As Boolean
-            If Not Me._next_switchboard._val Is Nothing Then
-                Dim _next As SwitchBoardOM = Me._get_active_next
-                Return _switchboard Is _next OrElse _next._find_from_right(_switchboard)
-            End If
-        End Function
-
-        ''' <summary>
         ''' The effective group is always the layout manager.
         ''' </summary>
         Protected Overrides Function _effective_group() As LayoutOM
             Dim retValue As LayoutOM = Me.LayoutManager
             Return retValue
         End Function
-
-        Public Overrides Sub NeedsRearrangement()
-            Me._effective_group().Rearrangement = True
-        End Sub
 
         ''' <summary>
         ''' A phase change is refused for a board with more than one supply slot, or one coupled on
@@ -541,16 +442,9 @@ Namespace Layouts
         End Sub
 
         ''' <summary>
-        ''' No parent layer is requested while deserializing.
-        ''' </summary>
-        Protected Overrides Function _needs_parent_layer(_root_container As RootContainer) As Boolean
-            Return MyBase._needs_parent_layer(_root_container) And Not RootContainer._deserializing
-        End Function
-
-        ''' <summary>
         ''' When another board is active, the orientation comes from that board.
         ''' </summary>
-        Public Overrides Function _terminal_orientation() As System.Type
+        Public Overrides Function _terminal_orientation() As System.Type Implements Primitives.CircuitOM._terminal_orientation
             If Me.ActiveSwitchboard Is Me Then
                 Return Me.T2.GetType
             Else
@@ -581,34 +475,8 @@ Namespace Layouts
         ''' is counted once. For example, left 3, self 4 and right 5 give 12. The _side argument is
         ''' ignored.
         ''' </summary>
-        Protected Overrides Function _retrieve_number_of_modules(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) As UInteger
+        Protected Overrides Function _retrieve_number_of_modules(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) As UInteger Implements Primitives.LayoutOM._retrieve_number_of_modules
             Return MyBase._retrieve_number_of_modules(VDFTypes.FeederSide.One) + Me._number_of_modules_from_left(False) + Me._number_of_modules_from_right(False)
-        End Function
-
-        ''' <summary>
-        ''' Unlike the SwitchBoardOM overload, this one matches the board itself. It returns False
-        ''' at the end of the chain.
-        ''' </summary>
-        Public Function _find_from_right(_circuit As CircuitOM) As Boolean
-            If _circuit Is Me Then
-                Return True
-            Else
-                Dim c As SwitchBoardOM = Me._get_active_next
-                If Not c Is Nothing Then
-                    Return c._find_from_right(_circuit)
-                End If
-            End If
-        End Function
-
-        Public Function _find_from_left(_circuit As CircuitOM) As Boolean
-            If _circuit Is Me Then
-                Return True
-            Else
-                Dim c As SwitchBoardOM = Me._get_active_previous
-                If Not c Is Nothing Then
-                    Return c._find_from_left(_circuit)
-                End If
-            End If
         End Function
 
         ''' <summary>
@@ -638,98 +506,7 @@ Namespace Layouts
             End If
         End Function
 
-        Protected Function _downstream_from_layer_transfer_self(_circuit As CircuitOM, _begun_dispose As Boolean) As Boolean
-            MyBase._downstream_for_layer_transfer(_circuit, _begun_dispose)
-        End Function
-
-        Public Overrides Function _downstream_for_layer_transfer(_circuit As CircuitOM, _begun_dispose As Boolean) As Boolean
-            Return Me._downstream_for_layer_transfer_left_or_right(_circuit, _begun_dispose) Or Me._downstream_from_layer_transfer_self(_circuit, _begun_dispose)
-        End Function
-
-        Protected Sub _box_from_left(_box As Box, _
-                      _box_for_conductors As Box,
-                      _box_no_incomer As Box) Implements Primitives.SwitchBoardOM._box_from_left
-
-            ' The undo snapshot is taken before the boxes change.
-            Me._check_undo_groupboxes()
-
-            Dim _root_container As RootContainer = Me._obtain_root_container
-
-            ' The group is removed and re-added around the box replacement so that the root
-            ' container registers it with the new box.
-            _root_container._remove_group(Me)
-            _b = New Box(_box)
-            _b_for_conductors = New Box(_box)
-            _b_no_incomer = New Box(_box_no_incomer)
-            _root_container._add_group(Me)
-
-
-            ' The same boxes are passed to every active previous board.
-            If Not Me._previous_switchboard._val Is Nothing Then
-                Dim previous As SwitchBoardOM = Me._get_active_previous
-                If Not previous Is Nothing Then
-                    previous._box_from_left(_box, _box_for_conductors, _box_no_incomer)
-                End If
-            End If
-
-        End Sub
-
-        Protected Sub _box_from_right(_box As Box, _box_for_conductors As Box, _box_no_incomer As Box) Implements PelmeRa.Primitives.SwitchBoardOM._box_from_right
-
-            Me._check_undo_groupboxes()
-
-            Dim _root_container As RootContainer = Me._obtain_root_container
-
-            _root_container._remove_group(Me)
-            _b = New Box(_box)
-            _b_for_conductors = New Box(_box)
-            _b_no_incomer = New Box(_box_no_incomer)
-            _root_container._add_group(Me)
-
-            If Not Me._next_switchboard._val Is Nothing Then
-                Dim _next As SwitchBoardOM = Me._get_active_next
-                If Not _next Is Nothing Then
-                    _next._box_from_right(_box, _box_for_conductors, _box_no_incomer)
-                End If
-            End If
-        End Sub
-
-        Protected Overridable Sub _additional_update_right(_box As Box, _box_for_conductors As Box, _box_no_incomer As Box) Implements PelmeRa.Primitives.SwitchBoardOM._additional_update_right
-
-            Me._add_circuits_boxes(_box, _box_for_conductors, _box_no_incomer)
-            MyBase._additional_update(_box, _box_for_conductors, _box_no_incomer)
-            If Not Me._next_switchboard._val Is Nothing Then
-                Dim _next As SwitchBoardOM = Me._get_active_next
-                If Not _next Is Nothing Then
-                    _next._additional_update_right(_box, _box_for_conductors, _box_no_incomer)
-                End If
-            End If
-        End Sub
-
-        Protected Overridable Sub _additional_update_left(_box As Box, _box_for_conductors As Box, _box_no_incomer As Box) Implements PelmeRa.Primitives.SwitchBoardOM._additional_update_left
-
-            Me._add_circuits_boxes(_box, _box_for_conductors, _box_no_incomer)
-            MyBase._additional_update(_box, _box_for_conductors, _box_no_incomer)
-
-            If Not Me._previous_switchboard._val Is Nothing Then
-                Dim previous As SwitchBoardOM = Me._get_active_previous
-
-                If Not previous Is Nothing Then
-                    previous._additional_update_left(_box, _box_for_conductors, _box_no_incomer)
-                End If
-            End If
-        End Sub
-
-        ''' <summary>
-        ''' Both passes start at this board, so its own circuit boxes and base update are applied in
-        ''' each pass.
-        ''' </summary>
-        Protected Overrides Sub _additional_update(_b As Box, _box_for_conductors As Box, _box_no_incomer As Box)
-            Me._additional_update_left(_b, _box_for_conductors, _box_no_incomer)
-            Me._additional_update_right(_b, _box_for_conductors, _box_no_incomer)
-        End Sub
-
-        Public Overrides Sub ShowConductor(node As ElectricalOMCommon.Tree.TreeNode)
+        Public Overrides Sub ShowConductor(node As ElectricalOMCommon.Tree.TreeNode) Implements Primitives.LayoutOM.ShowConductor
 
             Dim db_node As ElectricalOMCommon.db = CType(node, ElectricalOMCommon.db)
             Dim nex As SwitchBoardOM = Me._get_active_next
@@ -768,54 +545,6 @@ Namespace Layouts
                 MyBase.HideConductor()
             End If
         End Sub
-
-
-        ''' <summary>
-        ''' Notes that the functionality is just for information and doesn't change neither the layout nor appearance (from user point of view) 
-        ''' </summary>
-        Public ReadOnly Property _right_switch_open As Boolean
-            Get
-                Return Me.Internal._right_switch_open
-            End Get
-        End Property
-
-        ''' <summary>
-        ''' Notes that the functionality is just for information and doesn't change neither the layout nor appearance (from user point of view) 
-        ''' </summary>
-        Public ReadOnly Property _left_switch_open As Boolean Implements SwitchBoardOM._left_switch_open
-            Get
-                ' The left coupler state is read from the previous board's right switch. With no
-                ' previous board, the switch counts as closed.
-                Dim previous As SwitchBoardOM = Me._get_active_previous
-                Return Not previous Is Nothing AndAlso previous._right_switch_open
-            End Get
-        End Property
-
-        Protected Function _main_coupled_switchboard() As Boolean
-            ' The board holding the supply has an active supply set and a supply index other than
-            ' -1.
-            Return Not Me._active_supply._val Is Nothing AndAlso Not Me._active_supply_index._val = -1
-        End Function
-
-        ''' <summary>
-        ''' Walks left across closed couplers to the board holding the supply. It returns Nothing if
-        ''' an open coupler or the chain's end comes first.
-        ''' </summary>
-        Protected Function _coupled_switchboards_supply_from_left_internal() As SwitchBoardOM Implements SwitchBoardOM._coupled_switchboards_supply_from_left_internal
-            If Me._main_coupled_switchboard Then
-                Return Me
-            ElseIf Not Me._previous_switchboard._val Is Nothing AndAlso Me._previous_switch_closed Then
-                Return Me._get_active_previous._coupled_switchboards_supply_from_left_internal
-            End If
-        End Function
-
-        Protected Function _coupled_switchboards_supply_from_right_internal() As SwitchBoardOM Implements SwitchBoardOM._coupled_switchboards_supply_from_right_internal
-            If Me._main_coupled_switchboard Then
-                Return Me
-            ElseIf Not Me._next_switchboard._val Is Nothing AndAlso Me._next_switch_closed Then
-                Return Me._get_active_next._coupled_switchboards_supply_from_right_internal
-            End If
-        End Function
 
 
         Public Property _active_switchboard As Boolean Implements SwitchBoardOM._active_switchboard

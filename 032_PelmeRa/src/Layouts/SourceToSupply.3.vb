@@ -11,7 +11,7 @@ Imports Wintellect.PowerCollections
 
 
 Namespace Layouts
-    <Serializable()>
+    
     Partial Public Class SourceToSupply(Of SourceType As {Class, New, FeederOM}, ContainerType As {New, BasicContainer(Of CircuitOM)})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
 
@@ -104,13 +104,6 @@ Namespace Layouts
 
         End Function
 
-        Public Function _remove_previous_switchboard() As Boolean
-
-            Call _check_undo()
-            Return _remove_previous_switchboard_internal()
-
-        End Function
-
 
         Protected Sub _check_central()
 
@@ -125,7 +118,7 @@ Namespace Layouts
         End Sub
 
 
-        Protected Sub _manage_vdgroup_for_decoupling_left() Implements SwitchBoardOM._manage_vdgroup_for_decoupling_left
+        Protected Sub _manage_vdgroup_for_decoupling_left() Implements SwitchBoardOM._manage_vdgroup_for_decoupling_left, Primitives.SwitchBoardOM._manage_vdgroup_for_decoupling_left
 
             Call _check_undo()
             Call Me._remove_from_other_vdgroups_left()
@@ -133,7 +126,7 @@ Namespace Layouts
         End Sub
 
 
-        Protected Sub _manage_vdgroup_for_decoupling_right() Implements SwitchBoardOM._manage_vdgroup_for_decoupling_right
+        Protected Sub _manage_vdgroup_for_decoupling_right() Implements SwitchBoardOM._manage_vdgroup_for_decoupling_right, Primitives.SwitchBoardOM._manage_vdgroup_for_decoupling_right
 
             Call _check_undo()
             Call Me._remove_from_other_vdgroups_right()
@@ -194,7 +187,7 @@ Namespace Layouts
 
         End Sub
 
-        Public Sub _remove_next_switchboard(Optional for_orphan As Boolean = False)
+        Public Sub _remove_next_switchboard(Optional for_orphan As Boolean = False) Implements Primitives.SwitchBoardOM._remove_next_switchboard
 
             Call _check_undo()
 
@@ -233,26 +226,7 @@ Namespace Layouts
 
         End Sub
 
-        Public ReadOnly Property _coupled() As Boolean
-            Get
-                ' True while a next board is linked, whether or not its coupler is closed.
-                Return Me._next_switchboard._val IsNot Nothing
-            End Get
-        End Property
-
-        Public ReadOnly Property _coupled_previously() As Boolean
-            Get
-                Return Me._previous_switchboard._val IsNot Nothing
-            End Get
-        End Property
-
-        Public ReadOnly Property _coupled_after() As Boolean
-            Get
-                Return Me._next_switchboard._val IsNot Nothing
-            End Get
-        End Property
-
-        Public Overrides Sub _handle_cpd_from_source(node As element)
+        Public Overrides Sub _handle_cpd_from_source(node As element) Implements Primitives.LayoutOM._handle_cpd_from_source
 
             Call _check_undo()
 
@@ -323,7 +297,7 @@ Namespace Layouts
         End Sub
 
 
-        Public Overrides Sub _handle_rcd_from_source(node As element)
+        Public Overrides Sub _handle_rcd_from_source(node As element) Implements Primitives.LayoutOM._handle_rcd_from_source
 
             Call _check_undo()
 
@@ -396,54 +370,7 @@ Namespace Layouts
         End Function
 
 
-        Protected Sub _maintain_devices_internal(_other_node As DistributionBoard)
-
-            Dim selected_node As DistributionBoard = Me.TreeNode
-            ' The flag is raised only around the two copies and cleared afterwards, so the node
-            ' treats them as preparation for a close operation.
-            selected_node._pre_make_close_op = True
-
-            Call Me._copy_node_protective_devices_usage_internal(_other_node, selected_node)
-            Call Me._copy_node_protective_devices_ids(_other_node, selected_node)
-
-            selected_node._pre_make_close_op = False
-
-        End Sub
-
-        Protected Sub _maintain_coupled_devices_next()
-
-            Call _check_undo()
-
-            ' Devices are copied only when the right side was formerly active. The source node is
-            ' the next board's own view of this coupling.
-            If (Me._find_formerly_active_right()) Then
-
-                Dim _prospect_node As DistributionBoard = CType(Me._get_active_next()._previous_board.TreeNode, DistributionBoard)
-
-                Call _maintain_devices_internal(_prospect_node)
-
-            End If
-
-        End Sub
-
-        Protected Sub _maintain_coupled_devices_previous()
-
-            Call _check_undo()
-
-            ' Mirror of the next-side case: the previous board's view of this coupling supplies
-            ' the devices.
-            If (Me._find_formerly_active_left()) Then
-
-                Dim _prospect_node As DistributionBoard = CType(Me._get_active_previous()._next_board.TreeNode, DistributionBoard)
-
-                Call _maintain_devices_internal(_prospect_node)
-
-            End If
-
-        End Sub
-
-
-        Public Sub _coupler_devices_reversed_a(_reversed As Boolean)
+        Public Sub _coupler_devices_reversed_a(_reversed As Boolean) Implements Primitives.SwitchBoardOM._coupler_devices_reversed_a
 
             Call _check_undo()
 
@@ -451,7 +378,7 @@ Namespace Layouts
 
         End Sub
 
-        Public Sub _coupler_devices_reversed_b(_reversed As Boolean)
+        Public Sub _coupler_devices_reversed_b(_reversed As Boolean) Implements Primitives.SwitchBoardOM._coupler_devices_reversed_b
 
             Call _check_undo()
 
@@ -463,7 +390,7 @@ Namespace Layouts
         ''' code that handles as quick make as possible next switchboards as closed with no recursive passage in order to avoid treeview duplicate entropy
         ''' </summary>
         ''' <remarks></remarks>
-        Protected Sub _qmake_closed_next() Implements SwitchBoardOM._qmake_closed_next
+        Protected Sub _qmake_closed_next() Implements SwitchBoardOM._qmake_closed_next, Primitives.SwitchBoardOM._qmake_closed_next
 
             ' Nothing to do when the next board already supplies this one.
             If Me.ActiveSupply Is Me._get_active_next() Then Exit Sub
@@ -526,7 +453,7 @@ Namespace Layouts
         ''' code that handles as quick make as possible previous switchboards as closed with no recursive passage in order to avoid treeview duplicate entropy
         ''' </summary>
         ''' <remarks></remarks>
-        Protected Sub _qmake_closed_previous() Implements SwitchBoardOM._qmake_closed_previous
+        Protected Sub _qmake_closed_previous() Implements SwitchBoardOM._qmake_closed_previous, Primitives.SwitchBoardOM._qmake_closed_previous
 
             ' Nothing to do when the previous board already supplies this one.
             If Me.ActiveSupply Is Me._get_active_previous() Then Exit Sub
@@ -623,64 +550,6 @@ Namespace Layouts
 
         End Sub
 
-        Public Overrides ReadOnly Property SwitchboardspX As Double
-
-            Get
-
-                Dim _central_switchboard As SwitchBoardOM = Me._obtain_central_switchboard()
-
-                ' Coupled boards share the spacing of the central board. When no central board can
-                ' be found, 0 is returned.
-                If Not _central_switchboard Is Me Then
-
-                    If _central_switchboard Is Nothing Then Return 0
-
-                    Return _central_switchboard.SwitchboardspX
-
-                End If
-
-                Return MyBase.SwitchboardspX
-
-            End Get
-
-        End Property
-
-
-        Public Overrides ReadOnly Property SwitchboardspY As Double
-
-            Get
-
-
-                Dim _central_switchboard As SwitchBoardOM = Me._obtain_central_switchboard()
-
-                If Not _central_switchboard Is Me Then
-
-                    If _central_switchboard Is Nothing Then Return 0
-
-                    Return _central_switchboard.SwitchboardspY
-
-                End If
-
-                Return MyBase.SwitchboardspY
-
-            End Get
-
-        End Property
-
-
-        Public ReadOnly Property SwitchboardPrevious As CircuitOM Implements SwitchBoardOM.SwitchboardPrevious
-            Get
-                Return Me._switchboard_previous._val
-            End Get
-        End Property
-
-
-        Public ReadOnly Property SwitchboardNext As CircuitOM Implements SwitchBoardOM.SwitchboardNext
-            Get
-                Return Me._switchboard_next._val
-            End Get
-        End Property
-
         Public Sub UpdatePowerSources()
 
             For Each _circuit As CircuitOM In Me.Supplies
@@ -713,31 +582,6 @@ Namespace Layouts
             Call Me.Source.IncomerEarthHandler()
             Call Me.Source.IncomerSCHandler()
             Call Me.Source.HideConductorHandler()
-
-        End Sub
-
-        Public Sub _reset_coupled_devices_previous()
-
-            ' Clears the previous-side coupler devices and resets the previous-side array.
-            Call Me.Internal._remove_all_coupler_devices_a()
-            Call Me.Internal._initialize_previous_array()
-
-        End Sub
-
-
-        Public Sub _reset_coupled_devices_next()
-
-
-            ' Only the next-side coupler devices are removed; no array is reset on this side.
-            Call Me.Internal._remove_all_coupler_devices_b()
-
-        End Sub
-
-
-        Protected Sub _copy_protective_devices_information(_supply As DistributionBoard)
-
-            Call Me._copy_node_protective_devices_usage_internal(_supply, Me.TreeNode)
-            Call Me._copy_node_protective_devices_ids(_supply, Me.TreeNode)
 
         End Sub
 
@@ -806,7 +650,7 @@ Namespace Layouts
 
         End Sub
 
-        Public Sub _follow_activations_through_right()
+        Public Sub _follow_activations_through_right() Implements Primitives.SwitchBoardOM._follow_activations_through_right
 
             Call _check_undo()
 
@@ -825,7 +669,7 @@ Namespace Layouts
 
         End Sub
 
-        Public Sub _follow_activations_through_left()
+        Public Sub _follow_activations_through_left() Implements Primitives.SwitchBoardOM._follow_activations_through_left
 
             Call _check_undo()
 
@@ -839,19 +683,6 @@ Namespace Layouts
                 Call Me._get_active_previous()._follow_activations_through_left()
 
             End If
-
-        End Sub
-
-
-        Protected Sub _qmake_active(Optional from_couple_open As Boolean = False)
-
-            Call _check_undo()
-
-            ' Exits when no supply outside the downstream groups exists. Otherwise the board is
-            ' closed onto the index of that supply.
-            If Me._find_available_supply_for_opening() Is Nothing Then Exit Sub
-
-            Call Me.MakeClosed(Me._supplies.IndexOf(Me._find_available_supply_for_opening()), False, False)
 
         End Sub
 
@@ -886,7 +717,7 @@ Namespace Layouts
         End Sub
 
 
-        Public Function _can_be_supplied_by_previous_switchboard() As Boolean
+        Public Function _can_be_supplied_by_previous_switchboard() As Boolean Implements Primitives.SwitchBoardOM._can_be_supplied_by_previous_switchboard
 
             Dim _forbidden_circuits As New List(Of CircuitOM)
 
@@ -896,7 +727,7 @@ Namespace Layouts
 
         End Function
 
-        Public Function _can_be_supplied_by_next_switchboard() As Boolean
+        Public Function _can_be_supplied_by_next_switchboard() As Boolean Implements Primitives.SwitchBoardOM._can_be_supplied_by_next_switchboard
 
             Dim _forbidden_circuits As New List(Of CircuitOM)
 
@@ -1020,7 +851,7 @@ Namespace Layouts
 
         End Function
 
-        Public Function _bring_up_decision_about_supply(Optional from_double_click As Boolean = False) As Boolean
+        Public Function _bring_up_decision_about_supply(Optional from_double_click As Boolean = False) As Boolean Implements Primitives.SwitchBoardOM._bring_up_decision_about_supply
 
             ' The candidates are this board and its next board, minus any board that is an
             ' immediate coupling section.
@@ -1073,7 +904,7 @@ Namespace Layouts
 
         End Function
 
-        Public Sub _close_next_switch(_become_supply As Boolean)
+        Public Sub _close_next_switch(_become_supply As Boolean) Implements Primitives.SwitchBoardOM._close_next_switch
 
             Call _check_undo()
 
@@ -1094,22 +925,7 @@ Namespace Layouts
 
         End Sub
 
-        Public Sub _cleave()
-
-            Call _check_undo()
-
-            ' Reactivated from its own supplies only when no coupled board on the right supplies
-            ' it.
-            If Me._coupled_switchboards_supply_from_right_internal() Is Nothing Then
-
-
-                Call _qmake_active(True)
-
-            End If
-
-        End Sub
-
-        Public Overridable Sub _add_to_layers_dictionary_from_right(_root_container As RootContainer, _layer As MiviTro.Professional.vdPrimaries.vdLayer)
+        Public Overridable Sub _add_to_layers_dictionary_from_right(_root_container As RootContainer, _layer As MiviTro.Professional.vdPrimaries.vdLayer) Implements Primitives.SwitchBoardOM._add_to_layers_dictionary_from_right
 
             Call _check_undo()
 
@@ -1124,7 +940,7 @@ Namespace Layouts
 
         End Sub
 
-        Public Overridable Sub _add_to_layers_dictionary_from_left(_root_container As RootContainer, _layer As MiviTro.Professional.vdPrimaries.vdLayer)
+        Public Overridable Sub _add_to_layers_dictionary_from_left(_root_container As RootContainer, _layer As MiviTro.Professional.vdPrimaries.vdLayer) Implements Primitives.SwitchBoardOM._add_to_layers_dictionary_from_left
 
             Call _check_undo()
 
@@ -1140,7 +956,7 @@ Namespace Layouts
         End Sub
 
 
-        Public Overrides Sub _add_to_layers_dictionary(_root_container As RootContainer, _layer As MiviTro.Professional.vdPrimaries.vdLayer)
+        Public Overrides Sub _add_to_layers_dictionary(_root_container As RootContainer, _layer As MiviTro.Professional.vdPrimaries.vdLayer) Implements Primitives.CircuitOM._add_to_layers_dictionary
 
             MyBase._add_to_layers_dictionary(_root_container, _layer)
 
@@ -1184,39 +1000,6 @@ Namespace Layouts
             Next
 
             Return _supply
-
-        End Function
-
-        Public Function _available_supply_for_opening() As Boolean
-
-            Return Me._find_available_supply_for_opening() IsNot Nothing
-
-        End Function
-
-
-        Protected Function _switch_opening_possible_internal(_acting_supply As Boolean) As Boolean
-
-            ' When a left-coupled board supplies this group, the check is made on the next board
-            ' instead of on this one.
-            If _acting_supply Then
-
-                Return Me._get_active_next()._available_supply_for_opening()
-
-            End If
-
-            Return Me._available_supply_for_opening()
-
-        End Function
-        ''' <summary>
-        ''' Check if the operation is possible
-        ''' </summary>
-        ''' <returns></returns>
-        ''' <remarks></remarks>
-        Public Function _switch_opening_possible() As Boolean
-
-            Dim _acting_supply As Boolean = Not Me._coupled_switchboards_supply_from_left_internal() Is Nothing
-
-            Return _switch_opening_possible_internal(_acting_supply)
 
         End Function
 

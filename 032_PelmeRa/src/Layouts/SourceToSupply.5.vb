@@ -1,4 +1,4 @@
-Imports Algo
+Imports PelmeRa.Layouts.Algo
 Imports PelmeRa.Configs
 Imports PelmeRa.Elements
 Imports PelmeRa.Groups
@@ -10,7 +10,7 @@ Imports MiviTro.Geometry
 Imports Wintellect.PowerCollections
 
 Namespace Layouts
-    <Serializable>
+    
     Public Partial Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM
@@ -72,82 +72,24 @@ Namespace Layouts
                 Return Nothing
             End Get
         End Property
-
-        ''' <summary>
-        ''' Lays out this section and then each active previous section in turn. All of them add to
-        ''' the same list, so alignment later sees every final circuit of the chain.
-        ''' </summary>
-        Protected Overridable Sub _layout_final_circuits_from_left(_final_circuits As List(Of CircuitOM))
-            _layout_final_circuits_no_alignment_no_conductor(_final_circuits)
-            Dim _prev_layout_manager As SwitchBoardOM = _get_active_previous()
-            If _prev_layout_manager IsNot Nothing Then
-                _prev_layout_manager._layout_final_circuits_from_left(_final_circuits)
-            End If
-        End Sub
         Private Sub _layout_final_circuits_from_left_m(_final_circuits As List(Of CircuitOM)) Implements SwitchBoardOM._layout_final_circuits_from_left
             _layout_final_circuits_from_left(_final_circuits)
-        End Sub
-        Protected Overridable Sub _layout_final_circuits_from_right(_final_circuits As List(Of CircuitOM), Optional _downstream As Boolean = True)
-            If _downstream Then
-                _layout_final_circuits_no_alignment_no_conductor(_final_circuits)
-            End If
-            Dim _next_layout_manager As SwitchBoardOM = _get_active_next()
-            If _next_layout_manager IsNot Nothing Then
-                _next_layout_manager._layout_final_circuits_from_right(_final_circuits, True)
-            End If
         End Sub
         Private Sub _layout_final_circuits_from_right_m(_final_circuits As List(Of CircuitOM), _downstream As Boolean) Implements SwitchBoardOM._layout_final_circuits_from_right
             _layout_final_circuits_from_right(_final_circuits, _downstream)
         End Sub
-        Protected Overridable Sub _draw_conductors_final_circuits_from_left()
-            _draw_conductors_final_circuits(Atoms, ManagedSwitchboards, AddressOf _pdraw_conductor, False)
-            Dim _prev_layout_manager As SwitchBoardOM = _get_active_previous()
-            If _prev_layout_manager IsNot Nothing Then
-                _prev_layout_manager._draw_conductors_final_circuits_from_left()
-            End If
-        End Sub
         Private Sub _draw_conductors_final_circuits_from_left_m() Implements SwitchBoardOM._draw_conductors_final_circuits_from_left
             _draw_conductors_final_circuits_from_left()
         End Sub
-
-        Protected Overridable Sub _draw_conductors_final_circuits_from_right(Optional _downstream As Boolean = True)
-            If _downstream Then
-                _draw_conductors_final_circuits(Atoms, ManagedSwitchboards, AddressOf _pdraw_conductor, False)
-            End If
-            Dim _next_layout_manager As SwitchBoardOM = _get_active_next()
-            If _next_layout_manager IsNot Nothing Then
-                _next_layout_manager._draw_conductors_final_circuits_from_right(True)
-            End If
-        End Sub
         Private Sub _draw_conductors_final_circuits_from_right_m(_downstream As Boolean) Implements SwitchBoardOM._draw_conductors_final_circuits_from_right
             _draw_conductors_final_circuits_from_right(_downstream)
-        End Sub
-        ''' <summary>
-        ''' Passing False to the right pass keeps this section's conductors from being drawn twice.
-        ''' </summary>
-        Protected Overridable Sub _draw_conductors_final_circuits()
-            _draw_conductors_final_circuits_from_left()
-            _draw_conductors_final_circuits_from_right(False)
-        End Sub
-        ''' <summary>
-        ''' The right pass is told not to lay out this section again, because the left pass already
-        ''' did. Alignment runs only after both passes have filled the shared list. Conductors are
-        ''' drawn last so they follow the aligned positions.
-        ''' </summary>
-        Public Overridable Sub _layout_final_circuits()
-            Dim _final_circuits As New List(Of CircuitOM)
-            _layout_final_circuits_from_left(_final_circuits)
-            _layout_final_circuits_from_right(_final_circuits, False)
-            _palign_final_circuits(_final_circuits, Internal)
-            _draw_conductors_final_circuits_from_left()
-            _draw_conductors_final_circuits_from_right(False)
         End Sub
         ''' <summary>
         ''' Final circuits are placed first because the box from _box_with_final_circuits bounds
         ''' where distribution circuits go. Conductors are drawn only after the managed distribution
         ''' boards have been filtered against the triplets.
         ''' </summary>
-        Public Overrides Sub Layout(Optional _do_final_circuits As Boolean = True)
+        Public Overrides Sub Layout(Optional _do_final_circuits As Boolean = True) Implements Primitives.LayoutOM.Layout
             Dim _root_direct_descendant_dbs As IEnumerable(Of CircuitOM)
             Dim _triplets As List(Of Triplet) = Nothing
             _root_direct_descendant_dbs = _obtain_managed_dbs(_triplets, FeederSide.One, False)
@@ -159,27 +101,6 @@ Namespace Layouts
             _filter_managed_dbs(_root_direct_descendant_dbs, _triplets)
             _pdraw_conductors_groups_auto_mode(Me, _root_direct_descendant_dbs, _triplets, PositionX, PositionY, switchboards_pX, switchboards_pY)
         End Sub
-
-        Public ReadOnly Property LayoutManagerInternal As LayoutOM
-            Get
-                If _layout_manager IsNot Nothing Then
-                    Return _layout_manager._val
-                End If
-                Return Nothing
-            End Get
-        End Property
-        ''' <summary>
-        ''' Only the central section holds its own layout manager. Every other section reports the
-        ''' central one's.
-        ''' </summary>
-        Public ReadOnly Property LayoutManager As LayoutOM
-            Get
-                If _is_central Then
-                    Return LayoutManagerInternal
-                End If
-                Return _obtain_central_switchboard.LayoutManagerInternal
-            End Get
-        End Property
         ''' <summary>
         ''' The base result is dropped, and the caller gets _notify_undoredo instead.
         ''' </summary>
@@ -194,45 +115,12 @@ Namespace Layouts
         Protected Overrides Sub _store_figure_for_undo()
             MyBase._store_figure_for_undo()
         End Sub
-        Public Overrides ReadOnly Property Orientation As Relative
-            Get
-                Return Orientation2
-            End Get
-        End Property
-        ''' <summary>
-        ''' Every index reports the same orientation.
-        ''' </summary>
-        Public Overrides ReadOnly Property Orientation(index As UInteger) As Relative
-            Get
-                Return Orientation2
-            End Get
-        End Property
-        ''' <summary>
-        ''' Every holder is replaced with a fresh one. _central_switchboard starts True.
-        ''' </summary>
-        Protected Sub _init_ptrs()
-            _check_undo()
-            _layout_manager = New Ptr(Of LayoutOM)
-            _layout_manager_index = New Ptr(Of Integer)
-            _layout_manager_supply_index = New Ptr(Of Integer)
-            _active_supply = New Ptr(Of LayoutOM)
-            _active_supply_index = New Ptr(Of Integer)
-            _closed = New Ptr(Of Boolean)
-            _switchboard_next = New Ptr(Of SwitchBoardOM)
-            _switchboard_previous = New Ptr(Of SwitchBoardOM)
-            _next_switchboard = New Ptr(Of SwitchBoardOM)
-            _previous_switchboard = New Ptr(Of SwitchBoardOM)
-            _formerly_active_left = New Ptr(Of Boolean)
-            _formerly_active_right = New Ptr(Of Boolean)
-            _central_switchboard = New Ptr(Of Boolean)(True)
-            _former_active_switchboard = New Ptr(Of SwitchBoardOM)
-        End Sub
         ''' <summary>
         ''' The flag makes any call that comes back in while this one runs return an empty set,
         ''' which ends the walk on cyclic supply links. The parent is added only when it is not
         ''' already upstream of itself.
         ''' </summary>
-        Public Overrides Function _upstream_groups() As OrderedSet(Of GroupOM)
+        Public Overrides Function _upstream_groups() As OrderedSet(Of GroupOM) Implements Primitives.GroupOM._upstream_groups
             Dim _res As New OrderedSet(Of GroupOM)
             If _getting_upstream_groups = False Then
                 _getting_upstream_groups = True
@@ -248,11 +136,6 @@ Namespace Layouts
             End If
             Return _res
         End Function
-        Protected Sub _RaiseNeedLayoutInternal()
-            If _active_switchboard Then
-                MyBase.RaiseNeedLayout()
-            End If
-        End Sub
         Private Sub _RaiseNeedLayoutInternal_m() Implements SwitchBoardOM._RaiseNeedLayoutInternal
             _RaiseNeedLayoutInternal()
         End Sub
@@ -260,28 +143,11 @@ Namespace Layouts
         ''' Layout requests always go to the central section. They take effect only while it is the
         ''' active section.
         ''' </summary>
-        Public Overrides Sub RaiseNeedLayout()
+        Public Overrides Sub RaiseNeedLayout() Implements Primitives.CircuitOM.RaiseNeedLayout
             If _is_central = False Then
                 _obtain_central_switchboard()._RaiseNeedLayoutInternal()
             Else
                 _RaiseNeedLayoutInternal()
-            End If
-        End Sub
-        Public Property ChangingSupply As Boolean
-        ''' <summary>
-        ''' An inactive section does nothing. A non-central active section hands the call to the
-        ''' central one. The central section always lays out final circuits here, whatever the
-        ''' argument, then re-pins the tie sections.
-        ''' </summary>
-        Public Overrides Sub _RunLayout(Optional _final_circuits As Boolean = True)
-            If _active_switchboard Then
-                If _is_central = False Then
-                    CType(_obtain_central_switchboard, LayoutOM)._RunLayout(_final_circuits)
-                Else
-                    _check_undo()
-                    MyBase._RunLayout(True)
-                    _keep_tie_sections_beside()
-                End If
             End If
         End Sub
         Protected Overrides Sub _after_keeping_sections_last()
@@ -349,53 +215,6 @@ Namespace Layouts
                 End If
             End If
         End Sub
-
-        ''' <summary>
-        ''' Side One uses the base rule. Any other side gives the phase of the supply circuit at
-        ''' idx, or Nothing when that slot is empty.
-        ''' </summary>
-        Public Overrides Function _phase_of(idx As UInteger, side As FeederSide) As Object
-            Select Case side
-                Case FeederSide.One
-                    Return MyBase._phase_of(idx, side)
-                Case Else
-                    Dim _circuit As CircuitOM = _supplies.Item(idx)
-                    If _circuit IsNot Nothing Then
-                        Return _circuit.Phase
-                    End If
-                    Return Nothing
-            End Select
-        End Function
-        ''' <summary>
-        ''' Counts the sections to the left. Each section in the active-previous chain adds one, so
-        ''' a section with two sections to its left ends with _coupled_index 2, the same index
-        ''' _reset_coords_from_left would give it.
-        ''' </summary>
-        Public Sub _coord_from_left(ByRef _coupled_index As UInteger)
-            _coupled_index += 1
-            If _previous_switchboard._val IsNot Nothing Then
-                _get_active_previous()._coord_from_left(_coupled_index)
-            End If
-        End Sub
-        ''' <summary>
-        ''' The manager's coordinate is extended by the supply slot this section occupies. A
-        ''' negative slot index, or any exception while building the coordinate, gives Nothing.
-        ''' </summary>
-        Protected Function _coord_from_layout_manager() As IntRef()
-            Dim _lm As LayoutOM = LayoutManager
-            If _lm IsNot Nothing Then
-                Try
-                    If _layout_manager_supply_index._val >= 0 Then
-                        Return _extended_coord(_lm.coord, _supplies_indices(_layout_manager_supply_index._val))
-                    End If
-                    Return Nothing
-                Catch ex As Exception
-                    Return Nothing
-                End Try
-            Else
-                Return Nothing
-            End If
-        End Function
         Private Function _coord_from_layout_manager_m() As IntRef() Implements SwitchBoardOM._coord_from_layout_manager
             Return _coord_from_layout_manager()
         End Function
@@ -415,7 +234,7 @@ Namespace Layouts
                 Return _extended_coord(_basic_coord, _index)
             End If
         End Function
-        Public Overrides Sub _add_coords_to_page(Optional ByRef visited As List(Of Object) = Nothing)
+        Public Overrides Sub _add_coords_to_page(Optional ByRef visited As List(Of Object) = Nothing) Implements Primitives.GroupOM._add_coords_to_page
             MyBase._add_coords_to_page(visited)
             Dim _next As SwitchBoardOM = _get_active_next()
             If _next IsNot Nothing Then
@@ -425,7 +244,7 @@ Namespace Layouts
         ''' <summary>
         ''' visited keeps the walk along the next sections from looping.
         ''' </summary>
-        Public Overrides Sub _add_group_below_to_page(Optional ByRef visited As List(Of Object) = Nothing)
+        Public Overrides Sub _add_group_below_to_page(Optional ByRef visited As List(Of Object) = Nothing) Implements Primitives.GroupOM._add_group_below_to_page
             MyBase._add_group_below_to_page()
             If visited Is Nothing Then
                 visited = New List(Of Object)
@@ -486,39 +305,7 @@ Namespace Layouts
                 End If
             End Set
         End Property
-
-        ''' <summary>
-        ''' With _set_coord False the caller's own section is skipped, because the left pass already
-        ''' gave it an index. Each section that is set moves _coupled_index on by one for the next
-        ''' section to the right.
-        ''' </summary>
-        Public Sub _reset_coords_from_right(_coord As IntRef(), ByRef _coupled_index As UInteger, Optional _set_coord As Boolean = True)
-            If _set_coord Then
-                MyBase.coord = _extended_coord(_coord, _coupled_index)
-                _coupled_index += 1
-            End If
-            If _next_switchboard._val IsNot Nothing Then
-                Dim _next_layout_manager As SwitchBoardOM = _get_active_next()
-                If _next_layout_manager IsNot Nothing Then
-                    _next_layout_manager._reset_coords_from_right(_coord, _coupled_index, True)
-                End If
-            End If
-        End Sub
-        ''' <summary>
-        ''' Recurses before setting its own coordinate, so the leftmost section gets the lowest
-        ''' index. Example: sections L2, L1, central C and R1 get indices 0, 1, 2 and 3.
-        ''' </summary>
-        Public Sub _reset_coords_from_left(_coord As IntRef(), ByRef _coupled_index As UInteger)
-            If _previous_switchboard._val IsNot Nothing Then
-                Dim _previous_layout_manager As SwitchBoardOM = _get_active_previous()
-                If _previous_layout_manager IsNot Nothing Then
-                    _previous_layout_manager._reset_coords_from_left(_coord, _coupled_index)
-                End If
-            End If
-            MyBase.coord = _extended_coord(_coord, _coupled_index)
-            _coupled_index += 1
-        End Sub
-        Public Sub _reset_coords_no_order_from_right(_coord As IntRef(), ByRef _coupled_index As UInteger, Optional _set_coord As Boolean = True)
+        Public Sub _reset_coords_no_order_from_right(_coord As IntRef(), ByRef _coupled_index As UInteger, Optional _set_coord As Boolean = True) Implements Primitives.SwitchBoardOM._reset_coords_no_order_from_right
             If _set_coord Then
                 MyBase.coord_no_order = _extended_coord(_coord, _coupled_index)
                 _coupled_index += 1
@@ -527,7 +314,7 @@ Namespace Layouts
                 _get_active_next()._reset_coords_from_right(_coord, _coupled_index, True)
             End If
         End Sub
-        Public Sub _reset_coords_no_order_from_left(_coord As IntRef(), ByRef _coupled_index As UInteger)
+        Public Sub _reset_coords_no_order_from_left(_coord As IntRef(), ByRef _coupled_index As UInteger) Implements Primitives.SwitchBoardOM._reset_coords_no_order_from_left
             If _previous_switchboard._val IsNot Nothing Then
                 _get_active_previous()._reset_coords_from_left(_coord, _coupled_index)
             End If
@@ -539,7 +326,7 @@ Namespace Layouts
         ''' get per-section indices. A lone section takes the manager's coordinate as it is, and a
         ''' Nothing coordinate leaves everything unchanged.
         ''' </summary>
-        Public Sub _reset_coords_no_order()
+        Public Sub _reset_coords_no_order() Implements SwitchBoardOM._reset_coords_no_order
             If _resetting_coords_no_order = False Then
                 _resetting_coords_no_order = True
                 Dim _center_sb As SwitchBoardOM = _obtain_central_switchboard()
@@ -566,7 +353,7 @@ Namespace Layouts
         ''' Same rules as _reset_coords_no_order. The flag stops any nested call from resetting
         ''' again while this one runs.
         ''' </summary>
-        Public Sub _reset_coords()
+        Public Sub _reset_coords() Implements SwitchBoardOM._reset_coords
             If _resetting_coords = False Then
                 _resetting_coords = True
                 Dim _center_sb As SwitchBoardOM = _obtain_central_switchboard()
@@ -593,7 +380,7 @@ Namespace Layouts
         ''' Returns -1 when the active supply is a neighbouring section rather than one of this
         ''' section's supply slots.
         ''' </summary>
-        Public ReadOnly Property ActiveSupplyIndex As Integer
+        Public ReadOnly Property ActiveSupplyIndex As Integer Implements SwitchBoardOM.ActiveSupplyIndex
             Get
                 Dim _previous_switchboard As SwitchBoardOM = _get_active_previous()
                 Dim _next_switchboard As SwitchBoardOM = _get_active_next()
@@ -603,15 +390,6 @@ Namespace Layouts
                     Return _active_supply_index._val
                 End If
             End Get
-        End Property
-
-        Public Property ActiveSupply As LayoutOM
-            Get
-                Return _active_supply._val
-            End Get
-            Set(value As LayoutOM)
-                _active_supply._val = value
-            End Set
         End Property
 
         Public ReadOnly Property Supplies As BasicContainer(Of CircuitOM) Implements SwitchBoardOM.Supplies
@@ -629,47 +407,6 @@ Namespace Layouts
                 Return _active_switchboard
             End Get
         End Property
-        Protected Sub _mirror_other_switchboards_unconditional()
-            For Each _sb As SourceToSupply(Of SourceType, ContainerType) In _switchboards
-                If _sb IsNot Me Then
-                    _sb._point_to_same_objects(Me)
-                End If
-            Next
-            Dim _prev As SourceToSupply(Of SourceType, ContainerType) = _previous_board
-            If _prev IsNot Nothing Then
-                _prev._point_to_same_objects(Me)
-            End If
-            Dim _next As SourceToSupply(Of SourceType, ContainerType) = _next_board
-            If _next IsNot Nothing Then
-                _next._point_to_same_objects(Me)
-            End If
-        End Sub
-        ''' <summary>
-        ''' The active section pushes its objects to all linked sections. An inactive one adopts the
-        ''' objects of the first active member. Failing that it adopts those of the next board, and
-        ''' the previous board is consulted only when there is no next board.
-        ''' </summary>
-        Protected Sub _mirror_other_switchboards()
-            If _active_switchboard Then
-                _mirror_other_switchboards_unconditional()
-            Else
-                For Each _sb As SourceToSupply(Of SourceType, ContainerType) In _switchboards
-                    If _sb._active_switchboard Then
-                        _point_to_same_objects(_sb)
-                        Exit Sub
-                    End If
-                Next
-                If _next_board IsNot Nothing Then
-                    If _next_board._is_active Then
-                        _point_to_same_objects(_next_board)
-                    End If
-                ElseIf _previous_board IsNot Nothing Then
-                    If _previous_board._is_active Then
-                        _point_to_same_objects(_previous_board)
-                    End If
-                End If
-            End If
-        End Sub
         Protected Sub _remove_other_switchboards_from_model()
             For Each _sb As SourceToSupply(Of SourceType, ContainerType) In Switchboards
                 If _sb._active_switchboard = False Then
@@ -691,48 +428,22 @@ Namespace Layouts
         ''' Only then are the figures of inactive sections removed, so only the active section stays
         ''' in the model.
         ''' </summary>
-        Public Overrides Sub _restore_old_state()
+        Public Overrides Sub _restore_old_state() Implements Primitives.GroupOM._restore_old_state
             MyBase._restore_old_state()
             _mirror_other_switchboards()
             _remove_other_switchboards_from_model()
         End Sub
         ''' <summary>
-        ''' With no active section, the figure counts as floating.
-        ''' </summary>
-        Protected Overrides Function _floating_for_undo() As Boolean
-            Dim _active_switchboard As SourceToSupply(Of SourceType, ContainerType) = _retrieve_active_switchboard()
-            If _active_switchboard IsNot Nothing Then
-                Return _active_switchboard.Floating
-            End If
-            Return True
-        End Function
-        ''' <summary>
         ''' Returns True only for the call that sets the flag. It returns False when there is no
         ''' active section or the flag is already set.
         ''' </summary>
-        Public Function _flag_supply_object_in_use() As Boolean
+        Public Function _flag_supply_object_in_use() As Boolean Implements Primitives.SwitchBoardOM._flag_supply_object_in_use
             Dim _itrace As SourceToSupply(Of SourceType, ContainerType) = TryCast(ActiveSwitchboard, SourceToSupply(Of SourceType, ContainerType))
             If _itrace Is Nothing OrElse _itrace.__active_switchboard Then
                 Return False
             End If
             _itrace.__active_switchboard = True
             Return True
-        End Function
-        ''' <summary>
-        ''' Same search as ActiveSwitchboard but without its fallbacks, so this can return Nothing.
-        ''' </summary>
-        Protected Function _retrieve_active_switchboard() As SourceToSupply(Of SourceType, ContainerType)
-            For Each _switchboard As SourceToSupply(Of SourceType, ContainerType) In _switchboards
-                If _switchboard._active_switchboard Then
-                    Return _switchboard
-                End If
-            Next
-            If _next_board IsNot Nothing AndAlso _next_board._is_active Then
-                Return _next_board
-            ElseIf _previous_board IsNot Nothing AndAlso _previous_board._is_active Then
-                Return _previous_board
-            End If
-            Return Nothing
         End Function
 #End Region
     End Class

@@ -7,35 +7,10 @@ Imports PelmeRa.VDFTypes
 Imports Wintellect.PowerCollections
 
 Namespace Layouts
-    <Serializable()>
+    
     Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM, ISerializable
-
-        ''' <summary>
-        ''' Only the active switchboard removes figures. Any other board forwards the call to it,
-        ''' and nothing happens when no active board is found.
-        ''' </summary>
-        Protected Overrides Sub _remove_figures()
-            If Not _active_switchboard Then
-                Dim _active As SourceToSupply(Of SourceType, ContainerType) = _retrieve_active_switchboard()
-                If _active IsNot Nothing Then
-                    _active._remove_figures()
-                End If
-            Else
-                _check_undo()
-                MyBase._remove_figures()
-                For Each _supply As GroupOM In Supplies
-                    ' A supply with no Supply figure is removed as a group. Otherwise only its
-                    ' Supply figure is removed.
-                    If _supply.Supply Is Nothing Then
-                        _remove_figure_internal(_supply)
-                    Else
-                        _remove_figure_internal(_supply.Supply)
-                    End If
-                Next
-            End If
-        End Sub
 
         Protected Overrides Sub _redocument_figures()
             If Not _active_switchboard Then
@@ -53,27 +28,6 @@ Namespace Layouts
                     End If
                 Next
             End If
-        End Sub
-        Protected Sub _add_supply_figure_to_group(supply As CircuitOM)
-            'nothing to do here
-        End Sub
-        Protected Sub _remove_supply_to_group(supply As CircuitOM)
-            'nothing to do here
-        End Sub
-
-        Protected Sub _initialize_vdgroup() Implements SwitchBoardOM._initialize_vdgroup
-            'nothing here
-        End Sub
-
-        Protected Sub _prepare_supplies_for_presentation_mode()
-            Dim root_container = _obtain_root_container()
-            For Each _supply In _supplies
-                ' Each supply gets a presentation copy only once. An existing copy is kept.
-                If _supply IsNot Nothing AndAlso root_container._has_presentation_mode(_supply) = False Then
-                    root_container._add_presentation_mode(_supply, _get_copy(_supply))
-                End If
-
-            Next
         End Sub
 
 
@@ -108,40 +62,6 @@ Namespace Layouts
             Internal._resize(Atoms.Length, FeederSide.One)
             Internal._resize(_supplies.Length, FeederSide.Two)
         End Sub
-        Protected Sub _initialize_supplies_indices_array()
-            _check_undo()
-            ' Three-phase boards keep three index slots and single-phase boards keep one.
-            If Not _single_ph() Then
-                _supplies_indices = Array.CreateInstance(GetType(Object), 3)
-            Else
-                _supplies_indices = Array.CreateInstance(GetType(Object), 1)
-            End If
-        End Sub
-        ''' <summary>
-        ''' Without an index, the active supply index is stored as -1.
-        ''' </summary>
-        Protected Sub _make_active_supply(supply As CircuitOM, Optional supply_index As Integer = -1)
-            _check_undo()
-            _active_supply._val = supply
-            _active_supply_index._val = supply_index
-        End Sub
-        Protected Function _obtain_single_ph_supply_node(_supply As supply) As Tree.TreeNode
-            Dim _node As Tree.TreeNode
-            _obtain_tree_view().NeedCopySupply(_supply, _node)
-            Return _node
-        End Function
-        Protected Function _obtain_three_ph_supply_node(_supply As supply) As Tree.TreeNode
-            Dim _node As Tree.TreeNode
-            _obtain_tree_view().NeedCopySupply(_supply, _node)
-            Return _node
-        End Function
-        Protected Function _obtain_supply_node(_supply As supply)
-            If _single_ph() Then
-                Return _obtain_single_ph_supply_node(_supply)
-            Else
-                Return _obtain_three_ph_supply_node(_supply)
-            End If
-        End Function
 
         Public Function InstallPowerSupplyLast(root_container As RootContainer, type As Integer, Optional _special_treatment As Boolean = False, Optional dc As Boolean = False, Optional _undo_active As Boolean = True) As SingleSource Implements SwitchBoardOM.InstallPowerSupplyLast
             Dim k As Integer
@@ -315,25 +235,6 @@ Namespace Layouts
             End Set
 
         End Property
-        Public Overrides Property IsManualMode As Boolean
-            Get
-                Return MyBase.IsManualMode
-            End Get
-            Set(value As Boolean)
-                IsManualModeInternal = value
-                _apply_manual_mode_to_left(value)
-                _apply_manual_mode_to_right(value)
-                ' The preop delegate is only replaced in two cases: manual mode with Movement, or
-                ' automatic mode. Manual mode without Movement keeps whatever delegate was set
-                ' before.
-                If IsManualMode AndAlso Movement = True Then
-                    _raise_draw_conductor_for_movement_preop = AddressOf _prepare_conductor_paddings
-                ElseIf Not IsManualMode Then
-                    _raise_draw_conductor_for_movement_preop = AddressOf _do_nothing
-                End If
-            End Set
-
-        End Property
 
 
         Protected Overrides Sub _dispose_downstream_circuits()
@@ -365,13 +266,6 @@ Namespace Layouts
             Next
         End Sub
 
-        Public Overrides Sub RaiseDrawConductorAbove(Optional force As Boolean = False)
-            ' The base drawing runs only when _condition_to_raise_draw_conductor holds.
-            If _condition_to_raise_draw_conductor() Then
-                MyBase.RaiseDrawConductorAbove(force)
-            End If
-        End Sub
-
         Public Sub _raise_draw_conductor_from_left(Optional _inclusive As Boolean = True) Implements SwitchBoardOM._raise_draw_conductor_from_left
             Dim _left As SwitchBoardOM = _get_active_previous()
             ' _inclusive only affects this board. The recursive calls use the default True, so
@@ -399,87 +293,11 @@ Namespace Layouts
 
             Return _result
         End Function
-
-        Public Sub RaiseDrawConductorForSelf()
-            ' _drawing_conductor blocks re-entry while supplies draw their conductors. It is reset
-            ' only after the whole loop finishes.
-            If Not _drawing_conductor AndAlso _condition_to_raise_draw_conductor() Then
-                _drawing_conductor = True
-                Dim _has_managed_pair As Boolean = False
-                For j As Integer = 0 To _supplies.Length - 1
-                    Dim _supply As LayoutOM = _supplies.Item(j)
-                    ' Single sources, supplies already being disposed, and supplies on another
-                    ' layer draw nothing here.
-                    If _supply IsNot Nothing AndAlso _supply.BegunDispose = False AndAlso (TypeOf _supply IsNot SingleSourceOM And _supply.Layer Is Layer) AndAlso Not _condition_not_to_draw_conductor_for_presentation_mode(_supply) Then
-                        _check_undo()
-                        ' In automatic mode only the first managed pair draws with
-                        ' DrawConductorGroupsAutoMode. Every later managed pair, and every pair in
-                        ' manual mode, uses DrawConductorGroups.
-                        If _is_managed_pair(_supply, j) AndAlso Not IsManualMode AndAlso Not _has_managed_pair Then
-                            _supply.DrawConductorGroupsAutoMode(_switchboards.Item(j))
-                            _has_managed_pair = True
-                        Else
-                            _supply.DrawConductorGroups(_switchboards.Item(j))
-                        End If
-                    End If
-
-
-                Next
-                _drawing_conductor = False
-            End If
-        End Sub
-        ''' <summary>
-        ''' _supplies, _switchboards and _supplies_indices are read with the same j, so they must
-        ''' stay aligned slot for slot.
-        ''' </summary>
-        Protected Function _obtain_managed_pairs_internal(_manager As LayoutOM, Optional _unmanaged As Boolean = False) As List(Of Triplet)
-            Dim pairs As New List(Of Triplet)
-            For j As Integer = 0 To _supplies.Length - 1
-                Dim upstream_db As LayoutOM, _supply As LayoutOM = _supplies.Item(j)
-                If _supply IsNot Nothing AndAlso TypeOf _supply IsNot SingleSourceOM Then
-                    ' An extension board is matched against _manager through its upstream board
-                    ' rather than through itself.
-                    If _supply._acting_extension Then
-                        upstream_db = CType(CType(_supply, ExtensionBoardOM)._obtain_upstream_db(), LayoutOM)
-                    Else
-                        upstream_db = _supply
-                    End If
-                    ' _unmanaged inverts the filter: it keeps the supplies that are not fed from
-                    ' _manager, or all of them when managed conductors are off.
-                    If Not _unmanaged AndAlso upstream_db Is _manager AndAlso _condition_for_managed_conductors() Then
-                        pairs.Add(New Triplet(_supply, _switchboards.Item(j), _supplies_indices(j)))
-                    ElseIf _unmanaged AndAlso (upstream_db IsNot _manager OrElse Not _condition_for_managed_conductors()) Then
-                        pairs.Add(New Triplet(_supply, _switchboards.Item(j), _supplies_indices(j)))
-                    End If
-                End If
-            Next
-            ' List.Sort is not stable, so pairs with equal _index may come out in any order.
-            pairs.Sort(Function(x, y)
-                           If x._index < y._index Then
-                               Return -1
-                           ElseIf x._index = y._index Then
-                               Return 0
-                           Else
-                               Return 1
-                           End If
-                       End Function)
-            Return pairs
-
-        End Function
-
-        Public Function _obtain_managed_pairs_from_right(_manager As LayoutOM, Optional _unmanaged As Boolean = False) As List(Of Triplet) Implements SwitchBoardOM._obtain_managed_pairs_from_right
-            Dim pairs As List(Of Triplet) = _obtain_managed_pairs_internal(_manager, _unmanaged)
-            Dim _next As SwitchBoardOM = _get_active_next()
-            If _next IsNot Nothing Then
-                pairs.AddRange(_next._obtain_managed_pairs_from_right(_manager, _unmanaged))
-            End If
-            Return pairs
-        End Function
         ''' <summary>
         ''' The result runs from the furthest-left board to this one, because the previous chain is
         ''' collected before this board's own pairs.
         ''' </summary>
-        Public Function _obtain_managed_pairs_from_left(_manager As LayoutOM, Optional _unmanaged As Boolean = False) As List(Of Triplet) Implements SwitchBoardOM._obtain_managed_pairs_from_left
+        Public Function _obtain_managed_pairs_from_left(_manager As LayoutOM, Optional _unmanaged As Boolean = False) As List(Of Triplet) Implements SwitchBoardOM._obtain_managed_pairs_from_left, Primitives.SwitchBoardOM._obtain_managed_pairs_from_left
             Dim pairs As New List(Of Triplet)
             Dim _previous As SwitchBoardOM = _get_active_previous()
             If _previous IsNot Nothing Then
@@ -493,7 +311,7 @@ Namespace Layouts
         ''' The previous boards are listed first, then this board, then the boards to its right.
         ''' This board is gathered through the right-hand walk, so it appears once.
         ''' </summary>
-        Public Function _obtain_managed_pairs(_manager As LayoutOM, Optional _unmanaged As Boolean = False) As List(Of Triplet)
+        Public Function _obtain_managed_pairs(_manager As LayoutOM, Optional _unmanaged As Boolean = False) As List(Of Triplet) Implements Primitives.SwitchBoardOM._obtain_managed_pairs
             Dim pairs As New List(Of Triplet)
             Dim _previous As SwitchBoardOM = _get_active_previous()
             If _previous IsNot Nothing Then
@@ -502,37 +320,8 @@ Namespace Layouts
             pairs.AddRange(_obtain_managed_pairs_from_right(_manager, _unmanaged))
             Return pairs
         End Function
-        Protected Function _obtain_pairs_internal() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs_internal
-            Dim pairs As New List(Of Triplet)
-            Dim bb As CircuitOM
-            For j As Integer = 0 To _switchboards.Length - 1
-                If _switchboards.Item(j) IsNot Nothing Then
 
-                    bb = _supplies.Item(j)
-                    Dim db As SwitchBoardOM = TryCast(bb, SwitchBoardOM)
-                    ' When a supply is itself a switchboard, the pair uses its active switchboard.
-                    If db IsNot Nothing Then
-                        bb = db.ActiveSwitchboard
-                    End If
-
-                    ' Managed pairs are drawn in auto mode elsewhere, so they are listed here only
-                    ' in manual mode.
-                    If Not _is_managed_pair(bb, j) OrElse IsManualMode Then
-                        If TypeOf bb IsNot SingleSourceOM AndAlso bb IsNot Nothing Then
-                            pairs.Add(New Triplet(bb, Me, _supplies_indices(j)))
-                        End If
-                    End If
-                End If
-            Next
-
-            ' A reversed layout flips the pair order. A single pair needs no change.
-            If Internal._determine_if_reversed_layout AndAlso pairs.Count > 1 Then
-                pairs.Reverse()
-            End If
-            Return pairs
-        End Function
-
-        Public Function _obtain_pairs_from_right() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs_from_right
+        Public Function _obtain_pairs_from_right() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs_from_right, Primitives.SwitchBoardOM._obtain_pairs_from_right
             Dim pairs As List(Of Triplet) = _obtain_pairs_internal()
             Dim _next As SwitchBoardOM = _get_active_next()
             If _next IsNot Nothing Then
@@ -540,7 +329,7 @@ Namespace Layouts
             End If
             Return pairs
         End Function
-        Public Function _obtain_pairs_from_left() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs_from_left
+        Public Function _obtain_pairs_from_left() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs_from_left, Primitives.SwitchBoardOM._obtain_pairs_from_left
             Dim pairs As New List(Of Triplet)
             Dim _previous As SwitchBoardOM = _get_active_previous()
             If _previous IsNot Nothing Then
@@ -550,7 +339,7 @@ Namespace Layouts
             Return pairs
         End Function
 
-        Protected Function _obtain_pairs() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs
+        Protected Function _obtain_pairs() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs, Primitives.SwitchBoardOM._obtain_pairs
             Dim pairs As New List(Of Triplet)
             Dim _previous As SwitchBoardOM = _get_active_previous()
             If _previous IsNot Nothing Then
@@ -558,20 +347,6 @@ Namespace Layouts
             End If
             pairs.AddRange(_obtain_pairs_from_right())
             Return pairs
-        End Function
-
-        Protected Function _check_that_padding_should_not_change(_pairs As List(Of Triplet)) As Boolean
-            ' The result is True only when there is exactly one pair and it already has a padding.
-            ' Zero pairs or several pairs give False.
-            If _pairs.Count = 1 Then
-                If ConductorPadding(_pairs(0)._supply, _pairs(0)._index) Is Nothing Then
-                    Return False
-                Else
-                    Return True
-                End If
-            Else
-                Return False
-            End If
         End Function
 
     End Class

@@ -10,7 +10,7 @@ Imports PelmeRa.VDFTypes
 
 Namespace Layouts
 
-    <Serializable()>
+    
     Partial Public Class SourceToSupply(Of SourceType As {New,
                                          Class, FeederOM}, ContainerType As {New, BasicContainer(Of CircuitOM)})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
@@ -21,7 +21,7 @@ Namespace Layouts
         ''' Padding is recomputed only when pairs exist and their padding has changed. An acting
         ''' extension lays out against its upstream board rather than its own layout manager.
         ''' </summary>
-        Public Sub _handle_drawing_of_conductors_coupled_arrangement()
+        Public Sub _handle_drawing_of_conductors_coupled_arrangement() Implements Primitives.SwitchBoardOM._handle_drawing_of_conductors_coupled_arrangement
             _check_undo()
             Dim triplets As List(Of Algo.Triplet)
             triplets = _obtain_pairs()
@@ -88,19 +88,10 @@ Namespace Layouts
                 End If
             End If
         End Sub
-        ''' <summary>
-        ''' Delegates to the central switchboard, so coupled boards share one padding computation.
-        ''' </summary>
-        Public Sub _prepare_conductor_paddings()
-            Dim _sw As SwitchBoardOM = _obtain_central_switchboard()
-            If _sw IsNot Nothing Then
-                _sw._handle_drawing_of_conductors_coupled_arrangement()
-            End If
-        End Sub
         Protected Shared Sub _do_nothing()
 
         End Sub
-        Public Overrides Sub RaiseDrawConductorForMovement()
+        Public Overrides Sub RaiseDrawConductorForMovement() Implements Primitives.CircuitOM.RaiseDrawConductorForMovement
             ' The delegate must be set, and it runs before the base movement drawing.
             _raise_draw_conductor_for_movement_preop.Invoke()
             MyBase.RaiseDrawConductorForMovement()
@@ -116,17 +107,6 @@ Namespace Layouts
             _raise_draw_conductor_from_left(False)
             _raise_draw_conductor_from_right(False)
         End Sub
-        Protected Function _is_managed_pair(_effective_supply As LayoutOM, _supply_index As Integer) As _
-            Boolean
-            For Each _tri As Algo.Triplet In _obtain_central_switchboard()._obtain_managed_pairs(LayoutManager, False)
-                ' The match is on the from-index stored for the slot, not on the slot number
-                ' itself.
-                If _tri._supply Is _effective_supply AndAlso _tri._index = _supplies_indices(_supply_index) Then
-                    Return True
-                End If
-            Next
-            Return False
-        End Function
         ''' <summary>
         ''' _drawing_conductor blocks re-entry while drawing. skiped is only ever set to False, when
         ''' at least one supply draws, so the caller must start it at True.
@@ -164,7 +144,7 @@ Namespace Layouts
                 _drawing_conductor = False
             End If
         End Sub
-        Public Sub _RaiseDrawConductorRestricted()
+        Public Sub _RaiseDrawConductorRestricted() Implements Primitives.SwitchBoardOM._RaiseDrawConductorRestricted
             Dim _skipped As Boolean = True
             ' Neighbours are still redrawn when drawing this board is suppressed by movement or
             ' displacement.
@@ -192,22 +172,8 @@ Namespace Layouts
                 _post_untether(value)
             End Set
         End Property
-        ''' <summary>
-        ''' Walks the chain of previous boards recursively, always including each previous one. The
-        ''' chain must end with Nothing or this never returns.
-        ''' </summary>
-        Protected Sub _untethered_from_left(_value As Boolean, Optional _inclusive As Boolean = False)
-            If _inclusive Then UntetheredForSelf = _value
-            Dim _prev As SwitchBoardOM = _get_active_previous()
-            If _prev IsNot Nothing Then _prev._untethered_from_left(_value, True)
-        End Sub
         Private Sub SwitchBoardOM_untethered_from_left(_value As Boolean, _inclusive As Boolean) Implements SwitchBoardOM._untethered_from_left
             Me._untethered_from_left(_value, _inclusive)
-        End Sub
-        Protected Sub _untethered_from_right(_value As Boolean, Optional _inclusive As Boolean = False)
-            If _inclusive Then UntetheredForSelf = _value
-            Dim _next As SwitchBoardOM = _get_active_next()
-            If _next IsNot Nothing Then _next._untethered_from_right(_value, True)
         End Sub
         Private Sub SwitchBoardOM_untethered_from_right(_value As Boolean, _inclusive As Boolean) Implements SwitchBoardOM._untethered_from_right
             Me._untethered_from_right(_value, _inclusive)
@@ -231,30 +197,9 @@ Namespace Layouts
 #End Region
 
 #Region "Installation Power Supply"
-        Protected Overridable Sub _install_power_supply_post_op(supply As CircuitOM, _index As UInteger)
-            ' Nothing is redrawn while the supply is being copied or several sources are being
-            ' added.
-            If Not CType(supply, LayoutOM).Copying AndAlso Not RootContainer.CopyingAddingMultiSources Then
-                Me.DeleteConductors()
-                ' A board that was an extension regrows its layout manager instead of requesting
-                ' layout and drawing above.
-                If __formerly_extension Then
-                    __formerly_extension = False
-                    LayoutManager.Regrow()
-                Else
-                    RaiseNeedLayout()
-                    RaiseDrawConductorAbove(False)
-                End If
-
-                If IsManualMode() Then
-                    _prepare_conductor_paddings()
-                    RaiseDrawConductor()
-                End If
-            End If
-        End Sub
         Public Sub InstallPowerSupply(supply As CircuitOM, root_container As RootContainer,
                                                           Optional ByVal _from_index As Object = Nothing,
-                                                          Optional ByVal _to_index As Object = Nothing)
+                                                          Optional ByVal _to_index As Object = Nothing) Implements SwitchBoardOM.InstallPowerSupply
             Algo._possition_locked = False
             _check_undo()
             Dim index As Integer
@@ -311,62 +256,11 @@ Namespace Layouts
             ' Stays False if any step above throws.
             Algo._possition_locked = True
         End Sub
-
-        Public Sub InstallPowerSupplyAt(supply As CircuitOM, index As UInteger,
-                                                root_container As RootContainer,
-                                                Optional ByVal _from_index As Object = Nothing)
-            _check_undo()
-            ' The slot is always explicit here, so no free-slot search happens.
-            InstallPowerSupply(supply, root_container, _from_index, index)
-        End Sub
-        Protected Sub _check_layout_manager_internal(supply As LayoutOM, index As UInteger, _supply_index As UInteger)
-            _check_undo()
-            _make_layout_manager(supply, index, _supply_index)
-            _layout_manager._val._padding_adjustment_handler()
-        End Sub
-        ''' <summary>
-        ''' Returns True only when a new manager was made. It returns False when one exists or no
-        ''' supply is available.
-        ''' </summary>
-        Public Function _check_layout_manager() As Boolean
-            If LayoutManager Is Nothing Then
-                Dim _index As Integer
-                Dim _candidate As LayoutOM = _first_available_supply(_index)
-                If _candidate Is Nothing Then Return False
-                ' Passes the stored from-index together with the slot number.
-                _check_layout_manager_internal(_candidate, _supplies_indices(_index), _index)
-                Return True
-            End If
-            Return False
-        End Function
-        ''' <summary>
-        ''' Makes a manager even if one exists. _making_not_central is never reset here.
-        ''' </summary>
-        Public Function _force_layout_manager_for_coupling() As Boolean
-            _making_not_central = True
-            Dim _index As Integer
-            Dim _candidate As LayoutOM = _first_available_supply(_index)
-            If _candidate Is Nothing Then Return False
-            _check_layout_manager_internal(_candidate, _supplies_indices(_index), _index)
-            Return True
-        End Function
-        Protected Function _check_layout_manager(supply As LayoutOM, index As UInteger, _supply_index As UInteger) As _
-            Boolean
-            If LayoutManager Is Nothing Then
-                _check_layout_manager_internal(supply, index, _supply_index)
-                Return True
-            End If
-            Return False
-        End Function
         Protected Sub _delete_conductors_if_needed(_supply As CircuitOM, _index As UInteger)
             If TypeOf (_supply) Is SingleSourceOM Then
                 _check_undo()
                 Source.DeleteConductor(_index)
             End If
-        End Sub
-        Protected Sub _set_from_index(index As UInteger, from_index As Object)
-            _check_undo()
-            _supplies_indices(index) = from_index
         End Sub
         Protected Sub _prepare_db_figure_for_supply(supply As CircuitOM, u As UInteger)
             Regrow()
@@ -423,27 +317,8 @@ Namespace Layouts
         End Sub
 #End Region
 
-        Public Property AutoSpareNode As Tree.TreeNode Implements SwitchBoardOM.AutoSpareNode
-            Get
-                Return _autoSpare
-            End Get
-            Set(value As Tree.TreeNode)
-                _autoSpare = value
-            End Set
-        End Property
 
-        Public Function getAutoSpareNodeFromAll() As Tree.TreeNode
-            ' Returns the first switchboard spare node still attached to a tree. Otherwise it
-            ' returns its own, which may be detached or Nothing.
-            For Each _sb As SwitchBoardOM In Switchboards
-                If _sb.AutoSpareNode IsNot Nothing AndAlso _sb.AutoSpareNode.TreeView IsNot Nothing Then
-                    Return _sb.AutoSpareNode
-                End If
-            Next
-            Return _autoSpare
-        End Function
-
-        Public Sub ClearAutoSpareNodes()
+        Public Sub ClearAutoSpareNodes() Implements Primitives.SwitchBoardOM.ClearAutoSpareNodes
             Dim _to_remove As New List(Of Tree.TreeNode)
             Dim _tree As TreeViewEx
             Dim _skip As Boolean

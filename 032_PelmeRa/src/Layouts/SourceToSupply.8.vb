@@ -1,5 +1,5 @@
 Namespace Layouts
-<Serializable>
+
 Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM, New}, ContainerType As {Groups.BasicContainer(Of Primitives.CircuitOM), New})
     Inherits BaseExtensionBoard(Of SourceType, ContainerType)
     Implements Primitives.SwitchBoardOM, System.Runtime.Serialization.ISerializable
@@ -267,7 +267,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
     ''' ineligible or its switch is opened; no central board; or the central board already lays out
     ''' from this supply, or from an eligible supply that feeds the arrangement.
     ''' </summary>
-    Public Function _take_arrangement_layout_on_close() As Boolean
+    Public Function _take_arrangement_layout_on_close() As Boolean Implements Primitives.SwitchBoardOM._take_arrangement_layout_on_close
         If Not IsCoupled Then Return False
 
         Dim _active_index As Integer = _active_supply_index._val
@@ -293,7 +293,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
         Return True
     End Function
 
-    Public Function _lay_out_arrangement_from_feeding_supply() As Boolean
+    Public Function _lay_out_arrangement_from_feeding_supply() As Boolean Implements Primitives.SwitchBoardOM._lay_out_arrangement_from_feeding_supply
 
         If Not IsCoupled Then Return False
 
@@ -350,7 +350,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
             If _circ IsNot Nothing And TryCast(_circ, Primitives.SingleSourceOM) Is Nothing Then
                 ' Inverter distribution boards are reconnected as three-phase without neutral
                 ' whatever their own phase. Single sources are skipped.
-                If _circ.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(_circ.TreeNode, ElectricalOMCommon.DistributionBoard).IsInverter Then
+                If _circ.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(_circ.TreeNode, ElectricalOMCommon.db).IsInverter Then
                     _reset_connections_from_phase(i, ElectricalOMCommon.Elements.Phase.Three_P_WithoutNeutral_OneByThreeQuarters, VDFTypes.FeederSide.Two)
                 Else
                     _reset_connections_from_phase(i, _circ.Phase, VDFTypes.FeederSide.Two)
@@ -369,84 +369,12 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
         End If
     End Sub
 
-    ''' <summary>
-    ''' Values below _n are kept; from _n on they drop by _number(). Example: _number() = 3 and u =
-    ''' 3 give _n = 6, so 7 becomes 4 and 5 stays 5.
-    ''' </summary>
-    Protected Sub _correct_index(ByRef _u As UInt32, _n As UInt32)
-        If _u < _n Then Exit Sub
-        _u -= _number()
-    End Sub
-
-    Protected Sub _shift_down_indices(u As UInt32)
-        Dim _n As UInt32 = u + _number()
-
-        ''layout manager index
-        If _layout_manager_supply_index._val <> -1 Then
-            _correct_index(_layout_manager_supply_index._val, _n)
-        End If
-
-
-        ''active supply index
-        If _active_supply_index._val <> -1 Then
-            'the active supply index
-            _correct_index(_active_supply_index._val, _n)
-        End If
-    End Sub
-
-    ''' <summary>
-    ''' With no active supply, falls back to the position of the former active switchboard in
-    ''' _switchboards.
-    ''' </summary>
-    Protected Function _effective_active_supply_index() As UInt32
-        If _active_supply_index._val = -1 Then
-            Return _switchboards.IndexOf(_former_active_switchboard._val)
-        End If
-        Return _active_supply_index._val
-    End Function
-
     Protected Sub _enforce_supply_requirement()
         _check_undo()
     End Sub
 
-    ''' <summary>
-    ''' Lists from slot u + _number() onward move _number() slots down. Items whose index is not -1
-    ''' take their new slot, and -1 stays. Each vacated slot gets a new empty list, so no two slots
-    ''' share a list. Example: _number() = 1 and u = 2 move slot 3 to slot 2, and its items get
-    ''' index 2.
-    ''' </summary>
-    Protected Sub _shift_down_references(u As UInt32)
-        Dim nu As UInt32 = _number(),
-            _n As UInt32 = u + nu
-        If _n >= _references_configurations.Length Then Exit Sub
-        For i As Integer = _n To _references_configurations.Length - 1
-            For Each item As SwitchesConfigurationItem In _references_configurations(i)
-                If item._supply_index <> -1 Then
-                    item._supply_index = i - nu
-                End If
-            Next
-            _references_configurations(i - nu) = _references_configurations(i)
-            _references_configurations(i) = New List(Of SwitchesConfigurationItem)
-        Next
-    End Sub
 
-    Protected Sub _remove_references(u As UInt32)
-        _check_undo()
-        If _references_configurations IsNot Nothing AndAlso
-            _references_configurations.Length > 0 AndAlso
-            _references_configurations(u) IsNot Nothing Then
-            Dim _root As RootContainer = _obtain_root_container()
-            Dim _list As List(Of SwitchesConfigurationItem) =
-                _references_configurations(u)
-            For Each item As SwitchesConfigurationItem In _list
-                _root._remove_switches_item(item)
-            Next
-            _references_configurations(u).Clear()
-        End If
-    End Sub
-
-
-    Protected Overridable Sub _remove_supply(u As UInt32)
+    Protected Overridable Sub _remove_supply(u As UInt32) Implements Primitives.SwitchBoardOM._remove_supply
         If _begun_dispose Then Exit Sub
         _check_undo()
         _enforce_supply_requirement()
@@ -534,18 +462,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
         _remove_supply(u)
     End Sub
 
-    ''' <summary>
-    ''' True if this board, or any board reached to the right through _get_active_next, shares
-    ''' _switchboard's active switchboard.
-    ''' </summary>
-    Public Function _switchboard_already_appears_in_coupling_arrangement_from_right(_switchboard As Primitives.SwitchBoardOM) As Boolean
-        If _switchboard.ActiveSwitchboard Is ActiveSwitchboard Then Return True
-        Dim _active_next As Primitives.SwitchBoardOM = _get_active_next()
-        If _active_next IsNot Nothing Then Return _active_next._switchboard_already_appears_in_coupling_arrangement_from_right(_switchboard)
-        Return False
-    End Function
-
-    Public Sub _refresh_supplies()
+    Public Sub _refresh_supplies() Implements Primitives.SwitchBoardOM._refresh_supplies
         _check_undo()
         _replace_supplies(True, True)
         RaiseDrawConductor()
@@ -571,7 +488,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
     ''' flag is Not reversed here and reversed in _move_supply_down, so the two moves stay opposite
     ''' in either layout.
     ''' </summary>
-    Public Sub _move_supply_up(_index As Integer)
+    Public Sub _move_supply_up(_index As Integer) Implements Primitives.SwitchBoardOM._move_supply_up
         _check_undo()
         _index -= Atoms.Length
         Dim _atleast_down_top As Object = Internal._determine_if_reversed_layout()
@@ -580,7 +497,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
         _replace_supplies(True, False)
         RaiseDrawConductor()
     End Sub
-    Public Sub _move_supply_down(_index As Integer)
+    Public Sub _move_supply_down(_index As Integer) Implements Primitives.SwitchBoardOM._move_supply_down
         _check_undo()
         _index -= Atoms.Length
         Dim _atleast_down_top As Object = Internal._determine_if_reversed_layout()
@@ -589,28 +506,6 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
         _replace_supplies(True, False)
         RaiseDrawConductor()
     End Sub
-    Public Function _can_move_supply_up(_index As Integer) As Boolean
-        _index -= Atoms.Length
-        Dim _atleast_down_top As Object = Internal._determine_if_reversed_layout()
-        Dim _number_of_supplies As Integer = Supplies.Count,
-        _number_of_phases As UInt32 = _number()
-        ' _index counts phase positions. Example: with 3 supplies and 3 phases, a non-reversed
-        ' layout allows up for 0 to 5, which is every supply but the last. In a reversed layout
-        ' only index 0 is refused.
-        If Not _atleast_down_top Then Return _index < (_number_of_supplies - 1) * _number_of_phases Else Return _index > 0
-    End Function
-    Public Function _can_move_supply_down(_index As Integer) As Boolean
-        _index -= Atoms.Length
-        Dim _atleast_down_top As Object = Internal._determine_if_reversed_layout()
-        Dim _number_of_supplies As Integer = Supplies.Count,
-    _number_of_phases As UInt32 = _number()
-        ' Mirror of _can_move_supply_up: non-reversed refuses only 0, while reversed allows
-        ' indices below (supplies - 1) * phases.
-        If Not _atleast_down_top Then Return _index > 0 Else Return _index < (_number_of_supplies - 1) * _number_of_phases
-    End Function
-    Public Function _switchboard_already_appears_in_coupling_arrangement(_switchboard As Primitives.SwitchBoardOM) As Boolean
-        Return _switchboard_already_appears_in_coupling_arrangement_from_right(_switchboard)
-    End Function
 
 End Class
 End Namespace

@@ -9,21 +9,12 @@ Imports PelmeRa.VDFTypes
 Namespace Layouts
 
 
-    <Serializable()> _
     Partial Public Class SourceToSupply(Of SourceType As {Class, New, FeederOM}, ContainerType As {New, BasicContainer(Of CircuitOM)})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM
 
 
-        Protected Overrides Function _retrieve_key_from_parent() As PaddingKey
-            If Not LayoutManager Is Nothing Then
-                Return _retrieve_key(LayoutManager, Me.LayoutManagerFromIndex)
-            End If
-            Return Nothing
-        End Function
-
-
-        Protected Sub _remove_layout_manager()
+        Protected Sub _remove_layout_manager() Implements SwitchBoardOM._remove_layout_manager, Primitives.SwitchBoardOM._remove_layout_manager
             If Not Me._layout_manager._val Is Nothing Then
                 ' Kept in a local so Update can still run on the manager after removal.
                 Dim layout_manager As LayoutOM = Me._layout_manager._val
@@ -35,20 +26,6 @@ Namespace Layouts
         Private Sub _remove_layout_manager2() Implements SwitchBoardOM._remove_layout_manager
             Me._remove_layout_manager()
         End Sub
-
-        Protected Sub _remove_from_left_and_right()
-            Dim previous As SwitchBoardOM = _get_active_previous() 'First get prev
-            Dim _next As SwitchBoardOM = _get_active_next()
-            ' A neighbour stays linked if it is this board's active supply or has this board as
-            ' its active supply. Only plain side-by-side couplings are broken.
-            If Not previous Is Nothing AndAlso Not previous.ActiveSupply Is Me AndAlso Not ActiveSupply Is previous Then previous._remove_next_switchboard(False)
-            If Not _next Is Nothing AndAlso Not _next.ActiveSupply Is Me AndAlso Not ActiveSupply Is _next Then _next._remove_previous_switchboard()
-        End Sub
-
-        Public ReadOnly Property _removing_coupled_switchboard() As SwitchBoardOM
-            Get
-            End Get
-        End Property
 
         Protected Overrides Sub _remove_internal(where As CircuitOM, _dispose As Boolean, Optional _index As Object = Nothing)
             Try
@@ -74,7 +51,7 @@ Namespace Layouts
             End Try
         End Sub
 
-        Public Overrides Sub Cleanup(group As LayoutOM)
+        Public Overrides Sub Cleanup(group As LayoutOM) Implements Primitives.BaseOM.Cleanup
             _check_undo()
             MyBase.Cleanup(group)
             Dim _sup_index As UInteger
@@ -89,101 +66,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Protected Sub _make_supply_nodes_occupied(ByVal u As UInteger)
-            Dim supply As CircuitOM = Me._supplies(u)
-            ' Single sources, switchboards and trunking have no slot node to mark. Any other
-            ' supply is cast to GroupOM below.
-            If Not TypeOf supply Is SingleSourceOM AndAlso Not TypeOf supply Is SwitchBoardOM AndAlso Not TypeOf supply Is TrunkingOM Then
-                Dim tree As ElectricalOMCommon.Tree.TreeView = Me._obtain_tree_view()
-                Dim _nn As ElectricalOMCommon.Tree.TreeNode = Me._switchboards(u).TreeNode
-                Dim index As UInteger = DirectCast(supply, GroupOM)._find_node_index_from_real_index(Me._supplies_indices(u), Nothing)
-                tree.RaiseNeedsMakeOccupied(index, Phase, supply.TreeNode, _nn)
-            End If
-        End Sub
-
-        Protected Sub _make_supply_nodes_unoccupied(ByVal u As UInteger)
-            Dim supply As CircuitOM = Me._supplies(u)
-            ' Empty slots are tolerated here because the method below walks every slot, including
-            ' empty ones.
-            If Not supply Is Nothing AndAlso Not TypeOf supply Is SingleSourceOM AndAlso Not TypeOf supply Is SwitchBoardOM AndAlso Not TypeOf supply Is TrunkingOM Then
-                Dim tree As ElectricalOMCommon.Tree.TreeView = Me._obtain_tree_view()
-                Dim _nn As ElectricalOMCommon.Tree.TreeNode = Me._switchboards(u).TreeNode
-                Dim index As UInteger = DirectCast(supply, GroupOM)._find_node_index_from_real_index(Me._supplies_indices(u), Nothing)
-                tree.RaiseNeedsMakeUnoccupied(index, Phase, supply.TreeNode, _nn)
-            End If
-        End Sub
-
-        Protected Sub _make_all_supply_nodes_unoccupied()
-            For i As Integer = 0 To Me._supplies.Length - 1
-                ' The active supply's slot keeps its occupied mark.
-                If i <> Me._active_supply_index._val Then Me._make_supply_nodes_unoccupied(i)
-            Next
-        End Sub
-
-        Protected Sub _activate_supply(_supply As LayoutOM, Optional ByRef _from_index As Object = Nothing, Optional _supply_index As Object = Nothing _
-                                       , Optional root_container As RootContainer = Nothing)
-            _check_undo()
-            If root_container Is Nothing Then
-                root_container = Me._obtain_root_container()
-            End If
-            Dim copy As Boolean = _supply.Copying
-
-            Dim sguid As System.Guid
-            Dim _object As CircuitOM = _supply
-            Dim tn As ElectricalOMCommon.Tree.TreeNode
-            ' This flag makes _remove_internal, reached while the board is re-parented, leave
-            ' neighbour links alone. It is cleared at the end of this method and is not set for
-            ' copies.
-            If Not copy AndAlso Not root_container Is Nothing Then root_container._changing_active_supply = True
-            If Me._changing_supply Then Me.NoLayoutDependents = True
-            If Not copy AndAlso Not _supply.Supply Is Nothing Then
-                tn = _supply.Supply.TreeNode
-                ' The supply's single source is added to the root list without layout if it is
-                ' missing.
-                If root_container.List.IndexOf(_supply.Supply) = -1 Then
-                    root_container._AddSingleSourceNoLayout(_supply.Supply)
-                End If
-                ' If the source node is not at the top level, the tree is cleared and holds only
-                ' that node.
-                If root_container.TreeView.Nodes.IndexOf(tn) = -1 Then
-                    root_container.TreeView.Nodes.Clear()
-                    root_container.TreeView.Nodes.AddWithCircuit(tn)
-                End If
-                root_container.TreeView._RaiseMakeActiveSupply(tn)
-            End If
-            ' Device installation stays disabled while this board is added, and is re-enabled with
-            ' the same token.
-            sguid = _supply.DisableInstallDevices()
-            Dim index As Integer
-            If Not _from_index Is Nothing Then
-                _supply._AddNoLayout(Me, _from_index)
-            Else
-                ' With no index given, a slot is created and its index is returned through ByRef
-                ' _from_index.
-                _supply._create_position_for_switchboard(index, Me)
-                _supply._AddNoLayout(Me, index)
-                _from_index = index
-            End If
-            _supply.EnableInstallDevices(sguid)
-            ' The tree node is inserted only if this board is not already a child. Its position
-            ' counts the non-null atoms ahead of this board.
-            If _object.TreeNode.Nodes.IndexOf(Me.TreeNode) = -1 Then
-                tn = _object.TreeNode
-                Dim _index As UInteger
-                If Not _from_index Is Nothing Then
-                    _index = DirectCast(_supply, GroupOM)._find_node_index_from_real_index(_from_index, Me)
-                Else
-                    _index = DirectCast(_supply, GroupOM)._find_node_index_from_real_index(_supply.List.IndexOf(Me), Me)
-                End If
-                root_container.TreeView.RaiseNeedsInsertion(_index, Phase, tn, Me.TreeNode)
-                DirectCast(tn, System.Windows.Forms.TreeNode).Expand()
-            End If
-
-            If Not copy AndAlso Not _supply.Supply Is Nothing Then root_container._active_supply = _supply.Supply.TreeNode
-            If Not root_container Is Nothing Then root_container._changing_active_supply = False
-        End Sub
-
-        Public Overrides Function _find_node_index_from_real_index(idx As UInteger, Optional _object As CircuitOM = Nothing) As UInteger
+        Public Overrides Function _find_node_index_from_real_index(idx As UInteger, Optional _object As CircuitOM = Nothing) As UInteger Implements Primitives.GroupOM._find_node_index_from_real_index
             Dim i As Integer
             ' The result is the count of non-null atoms that come before _object, and idx does not
             ' affect it. With Atoms {A, Nothing, B, Me} and _object Me the result is 2. If _object
@@ -200,57 +83,9 @@ Namespace Layouts
             Return _c
         End Function
 
-        Protected Overrides Sub _recreate_tree_node_collection()
-
-        End Sub
-
-
-        Public Overrides Function Reterminal(Optional ByVal _source As LayoutOM = Nothing, Optional ByRef index As UInteger = 0) As MiviTro.Geometry.gPoint
-            Return Terminal(_source, index)
-        End Function
-
         Protected Function _index_from_switchboard() As Object
             Return Me.ActiveSwitchboard.Switchboards.IndexOf(Me)
         End Function
-
-        Public Overrides Function Terminal(Optional ByVal _source As LayoutOM = Nothing, Optional ByRef index As UInteger = 0) As MiviTro.Geometry.gPoint
-            If Not _source Is Nothing Then
-                ' The index written back is this board's position among the active switchboard's
-                ' boards. With no source the result is a default gPoint and index is unchanged.
-                index = _index_from_switchboard()
-                Return (Me.ActiveSwitchboard.Internal.Way(index, FeederSide.Two))
-            Else
-                Return New gPoint
-            End If
-        End Function
-
-        Public Sub RemoveConductorsForSupply(_supply As CircuitOM)
-            For i As Integer = 0 To Me._supplies.Length - 1
-                Me._check_undo()
-                If Me._supplies(i) Is _supply Then
-                    ' Every slot holding _supply loses its conductor, so a supply that feeds
-                    ' several slots is cut from all of them.
-                    Me.Source.DeleteConductor(i)
-                End If
-            Next
-        End Sub
-
-        Public Function FromIndex() As Integer
-            Dim _index As Integer = Me._switchboards.IndexOf(Me)
-            ' Returns -1 when this board is not in _switchboards or has no recorded supply index
-            ' at its position.
-            If _index >= 0 AndAlso _index < Me._supplies_indices.Length Then
-                Return Me._supplies_indices(_index)
-            Else
-                Return -1
-            End If
-        End Function
-
-        Public ReadOnly Property SuppliesIndexes(_u As UInteger) As Integer Implements SwitchBoardOM.SuppliesIndexes
-            Get
-                Return Me._supplies_indices(_u)
-            End Get
-        End Property
 
         Public ReadOnly Property SuppliesIndexesArray() As Object() Implements SwitchBoardOM.SuppliesIndexesArray
             Get
@@ -277,7 +112,7 @@ Namespace Layouts
             Return Me._get_active_next()
         End Function
 
-        Public Sub _displace_left(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._displace_left
+        Public Sub _displace_left(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._displace_left, Primitives.SwitchBoardOM._displace_left
             Me._check_undo()
             ' With _go False only the neighbours move. Neighbours are always called with True, so
             ' the whole chain on that side moves.
@@ -290,7 +125,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Sub _displace_right(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements SwitchBoardOM._displace_right
+        Public Sub _displace_right(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements SwitchBoardOM._displace_right, Primitives.SwitchBoardOM._displace_right
             Me._check_undo()
             If _go Then
                 MyBase.Displacement(False) = _ff
@@ -306,7 +141,7 @@ Namespace Layouts
             Me.BaseOrigin += _ff
         End Sub
 
-        Public Sub _offset_left(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._offset_left
+        Public Sub _offset_left(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._offset_left, Primitives.SwitchBoardOM._offset_left
             Me._check_undo()
             If _go Then
                 Me._offset_internal(_ff)
@@ -317,7 +152,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Sub _offset_right(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._offset_right
+        Public Sub _offset_right(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._offset_right, Primitives.SwitchBoardOM._offset_right
             Me._check_undo()
             If _go Then
                 Me._offset_internal(_ff)
@@ -347,7 +182,7 @@ Namespace Layouts
             Next
         End Sub
 
-        Protected Sub _origin_internal(_f As MiviTro.Geometry.gPoint)
+        Protected Sub _origin_internal(_f As MiviTro.Geometry.gPoint) Implements SwitchBoardOM._origin_internal, Primitives.SwitchBoardOM._origin_internal
             Dim obj As SwitchBoardOM = Me._get_active_previous
             If Not obj Is Nothing Then
                 ' While the previous board is placing this switchboard, only this board and those
@@ -400,7 +235,7 @@ Namespace Layouts
             End Set
         End Property
 
-        Public Overrides Sub _remove_to_upstream_group(_item As Object, ByRef visited As Collections.Generic.List(Of Object))
+        Public Overrides Sub _remove_to_upstream_group(_item As Object, ByRef visited As Collections.Generic.List(Of Object)) Implements Primitives.GroupOM._remove_to_upstream_group
             ' Group membership is kept on the central board, so other boards forward to it. A
             ' board that is becoming non-central acts locally instead.
             If Not Me._is_central AndAlso Not Me._making_not_central Then
@@ -419,7 +254,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Overrides Sub _add_to_upstream_group(_item As Object, Optional ByRef visited As Collections.Generic.List(Of Object) = Nothing)
+        Public Overrides Sub _add_to_upstream_group(_item As Object, Optional ByRef visited As Collections.Generic.List(Of Object) = Nothing) Implements Primitives.GroupOM._add_to_upstream_group
             If Not Me._is_central Then
                 Me._obtain_central_switchboard()._RAddItem(_item, visited)
             Else
@@ -432,17 +267,6 @@ Namespace Layouts
                     Dim manager As LayoutOM = Me.LayoutManager
                     If Not manager Is Nothing AndAlso manager.Layer(False) Is Me.Layer(False) Then manager._RAddItem(_item, visited)
                 End If
-            End If
-        End Sub
-
-        Protected Sub _couple_movement(_movement As Boolean)
-            Dim _board As SwitchBoardOM = Me._get_active_previous()
-            If Not _board Is Nothing Then
-                _board.Movement = _movement
-            End If
-            _board = Me._get_active_next()
-            If Not _board Is Nothing Then
-                _board.Movement = _movement
             End If
         End Sub
 
@@ -464,8 +288,6 @@ Namespace Layouts
                 End If
             End Set
         End Property
-
-        Public Property DisableConductorsRedrawingForDisplacement As Boolean
 
         Public Overrides WriteOnly Property Displacement(Optional _cond As Boolean = False) As Object
             Set(value As Object)
@@ -496,16 +318,11 @@ Namespace Layouts
             End Set
         End Property
 
-        Public Overrides ReadOnly Property LayoutOrientation As System.Type
+        Public Overrides ReadOnly Property LayoutOrientation As System.Type Implements Primitives.LayoutOM.LayoutOrientation
             Get
                 Return Me.T1.GetType
             End Get
         End Property
-
-        Public Overrides Sub ResetConnectionsHandler(u As UInteger, obj As CircuitOM)
-            ' Connection resets are skipped while copying.
-            If Not Me.Copying Then MyBase.ResetConnectionsHandler(u, obj)
-        End Sub
 
         Protected Sub _install_supply_padding(ByVal supply As CircuitOM, ByVal _extent As Double)
             supply.Internal._install_supply_padding(_extent)
@@ -548,7 +365,7 @@ Namespace Layouts
             Me._recreate_db_labels()
         End Sub
 
-        Protected Sub _replace_supplies(Optional _update As Boolean = True, Optional allow_non_actve As Boolean = False)
+        Protected Sub _replace_supplies(Optional _update As Boolean = True, Optional allow_non_actve As Boolean = False) Implements SwitchBoardOM._replace_supplies
             Dim root_container As RootContainer = Me._obtain_root_container()
             ' Runs only on the active board unless allow_non_actve is set, and never while the
             ' root container copies the database.
@@ -570,34 +387,11 @@ Namespace Layouts
             Me._replace_supplies(_update, allow_non_actve)
         End Sub
 
-        Protected Overrides Sub _resize_graphic(u As UInteger)
-            MyBase._resize_graphic(u)
-        End Sub
-
         Protected Overrides Sub _regrow_post_op_for_conductors()
             If Me.IsManualMode Then
                 Me._prepare_conductor_paddings()
                 Me.RaiseDrawConductor()
             End If
-        End Sub
-
-        Public Overrides Sub _Regrow(ByVal length As System.UInt32)
-            Me._check_undo()
-            Me._standard_regrow(length)
-            Me.Internal._draw_ways(FeederSide.Two)
-            Me._standard_regrow_post_op_one()
-            Me._standard_regrow_post_op_two()
-            For i As Integer = 0 To Me._supplies.Length - 1
-                ' Slots without an actual module are skipped.
-                Dim supply As CircuitOM = Me._supplies.ActualModules(i)
-                If Not supply Is Nothing Then
-                    Me._reset_connections_from_phase(i, supply.Phase, FeederSide.Two)
-                End If
-            Next
-            ' Passing False for allow_non_actve limits this to the active board, and the update is
-            ' left to the caller.
-            Me._replace_supplies(False, False)
-            Me._have_placement()
         End Sub
 
         Protected Sub _finish_regrow_procedure()
@@ -631,7 +425,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Sub _reorientation_right(ByVal M As MiviTro.Geometry.Matrix, ByVal items As System.Collections.Generic.List(Of MiviTro.Professional.vdPrimaries.vdFigure))
+        Public Sub _reorientation_right(ByVal M As MiviTro.Geometry.Matrix, ByVal items As System.Collections.Generic.List(Of MiviTro.Professional.vdPrimaries.vdFigure)) Implements Primitives.SwitchBoardOM._reorientation_right
             Me._reorientation(M, items)
             ' The internal figure and single-source internals are added without duplicates. The
             ' next board is then reoriented with the same list.

@@ -5,7 +5,6 @@ Imports PelmeRa.VDFTypes
 
 Namespace Layouts
 
-    <Serializable()> _
     Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM
@@ -15,7 +14,7 @@ Namespace Layouts
         ''' single power supply. Layout, tree-select events and conductor redraws are suppressed
         ''' during the work, and the finally blocks restore them in reverse order.
         ''' </summary>
-        Public Sub _prepare_to_be_orphaned() Implements Primitives.LayoutOM._prepare_to_be_orphaned
+        Public Sub _prepare_to_be_orphaned() Implements Primitives.LayoutOM._prepare_to_be_orphaned, Primitives.SwitchBoardOM._prepare_to_be_orphaned
 
             ' Both values are read before any change, because the later steps shrink _supplies.
             ' The product is passed to MakeClosed.
@@ -236,24 +235,6 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Sub _handle_placement(_supply As LayoutOM, u As UInteger)
-            _check_undo()
-
-            ' The side-two connection at u is reset for any supply, but only a SingleSourceOM is
-            ' placed.
-            _reset_external_connection(Internal, u, 0, FeederSide.two)
-            If TypeOf _supply Is SingleSourceOM Then
-                Internal._place_supply(u, _supply)
-            End If
-        End Sub
-
-        Protected Sub _set_switchboard_for_supply(supply As CircuitOM, _switchboard As SwitchBoardOM)
-            Dim _s_supply = TryCast(supply, SingleSourceOM)
-            If _s_supply IsNot Nothing Then
-                _s_supply.switch_board = _switchboard
-            End If
-        End Sub
-
         ''' <summary>
         ''' Only a caller that finds no lock gets a new token. EnableSuppliesDocuments releases the
         ''' lock only for that same token.
@@ -264,10 +245,6 @@ Namespace Layouts
                 Return CType(_disable_supplies_lock, Guid)
             End If
         End Function
-
-        Protected Sub EnableSuppliesDocuments(_guid As Guid)
-            If _disable_supplies_lock IsNot Nothing AndAlso _guid.Equals(_disable_supplies_lock) Then _disable_supplies_lock = Nothing
-        End Sub
 
         ''' <summary>
         ''' Clones this board for a new supply. The tree node is copied from the first linked board
@@ -343,25 +320,10 @@ Namespace Layouts
             newsw._undo_active = True
         End Sub
 
-        Protected Sub _resize_switchboards_side_two(u As UInteger)
-            For Each s In _switchboards
-                s.Internal._resize(u, FeederSide.two)
-            Next
-        End Sub
-
         Protected Sub _redim_preserve_supplies_indices(u As UInteger)
             ' u is the upper bound, so the array ends up with u+1 entries.
             ReDim Preserve _supplies_indices(CType(u, Integer))
             _mirror_other_switchboards()
-        End Sub
-
-        Public Sub _supply_container_resized_handler(u As UInteger, _container As BasicContainer(Of CircuitOM))
-            If _active_switchboard Then
-                ' The container now has u slots, so the indices get upper bound u-1 and the same
-                ' length. u must be at least 1.
-                _redim_preserve_supplies_indices(u - 1)
-                _resize_switchboards_side_two(u)
-            End If
         End Sub
 
         Protected Sub _resize_supplies_indices(u As UInteger)
@@ -370,16 +332,11 @@ Namespace Layouts
             If (u - 1) >= _supplies_indices.Length Then ReDim Preserve _supplies_indices(CInt(u) - 1)
         End Sub
 
-        Public Sub _resize_supply_container(u As UInteger)
-            _check_undo()
-            _supplies._resize(u)
-        End Sub
-
 
         ''' <summary>
         ''' Skipped while copying for undo. Resets to an empty board that is linked only to itself.
         ''' </summary>
-        Public Sub _clear_supplies_for_copy()
+        Public Sub _clear_supplies_for_copy() Implements Primitives.SwitchBoardOM._clear_supplies_for_copy
             If Not CopyingForUndo Then
                 _check_undo()
 
@@ -427,17 +384,6 @@ Namespace Layouts
             End If
         End Sub
 
-        Protected Sub _resize_references(u As UInteger)
-            _check_undo()
-            ' Upper bound u-1 gives u entries. Existing lists are kept and new slots get empty
-            ' lists.
-            ReDim Preserve _references_configurations(CInt(u - 1))
-            For i As Integer = 0 To u - 1
-                If _references_configurations(i) Is Nothing Then _references_configurations(i) = New List(Of SwitchesConfigurationItem)
-            Next
-
-        End Sub
-
         Public Sub _handle_resizing_for_removal()
             _check_undo()
 
@@ -483,10 +429,6 @@ Namespace Layouts
         End Sub
 
         Protected Sub _reorder_supplies_internal()
-        End Sub
-
-        Protected Sub _reorder_supplies_internal(_supply As Primitives.CircuitOM, _index As UInteger, _old_index As UInteger)
-
         End Sub
 
 

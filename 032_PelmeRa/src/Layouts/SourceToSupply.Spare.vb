@@ -6,7 +6,7 @@ Imports PelmeRa.Primitives
 Imports PelmeRa.VDFTypes
 
 Namespace Layouts
-<Serializable>
+
 Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
     Inherits BaseExtensionBoard(Of SourceType, ContainerType)
     Implements SwitchBoardOM
@@ -14,7 +14,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
     ''' Rebuilds the automatic spare ways: clears them, then adds one per fed switchboard whose tree
     ''' node is not yet in a tree view.
     ''' </summary>
-    Public Sub SetSpareAutonodes()
+    Public Sub SetSpareAutonodes() Implements Primitives.SwitchBoardOM.SetSpareAutonodes
         ClearAutoSpareNodes()
 
         ' Counts every non-null circuit passed so far, skipped ties excepted; it is both the

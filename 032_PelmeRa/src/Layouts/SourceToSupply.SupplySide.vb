@@ -8,18 +8,6 @@ Imports MiviTro.Professional.vdPrimaries
 
 Namespace Layouts
 Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
-    ' SOURCE SIDE
-
-    ''' <returns>the tree node of the switchboards (this switchboard or the one before that is active</returns>
-    Protected Function _treenode_for_supply_side_devices() As Tree.TreeNode
-        ' A board not in its own switchboard list puts supply-side devices on the former active
-        ' switchboard's node.
-        If Not _switchboards.Contains(Me) Then
-            Return _former_active_switchboard._val.TreeNode
-        Else
-            Return TreeNode
-        End If
-    End Function
 
     ''' <summary>
     ''' Rebuilds protection on the supply side. The supply's layout is suspended throughout, and the
@@ -60,52 +48,11 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
     ''' Same four handlers in the same order as _incomer_devices, but with no conductor, no supply
     ''' replacement and no layout suspension.
     ''' </summary>
-    Public Sub refreshIncomerDevices()
+    Public Sub refreshIncomerDevices() Implements Primitives.LayoutOM.refreshIncomerDevices
         _IncomerIsolatorHandler()
         _IncomerSPDHandler()
         _IncomerEarthHandler()
         _IncomerSCHandler()
-    End Sub
-
-    Protected Sub _incomer_devices()
-        _check_undo()
-        Dim _guid_super As Object = Nothing
-        ' Each DisableLayout token goes back to the EnableLayout of the same object.
-        If Group IsNot Nothing Then _guid_super = Group.DisableLayout
-
-        Dim _guid = DisableLayout()
-        ' incomer part
-        If Source.ConductorShown Then _incomer_conductor_handler()
-        _IncomerIsolatorHandler()
-        _IncomerSPDHandler()
-        _IncomerEarthHandler()
-        _IncomerSCHandler()
-
-        ' SUPPLY SIDE
-        _replace_supplies(True, False)
-
-        If Group IsNot Nothing Then Group.EnableLayout(_guid_super)
-
-        EnableLayout(_guid)
-    End Sub
-
-    Protected Sub _device_preparations(supply As CircuitOM, _index As UInteger, _from_index As UInteger, _secondary_supply As Boolean)
-        Dim con As RootContainer = _obtain_root_container()
-        ' No devices are prepared without a root container or while it is copying a switchboard.
-        If con Is Nothing OrElse con._copying_db Then Exit Sub
-        _check_undo()
-        ' supply side part
-        Dim _supp_layout As LayoutOM = CType(supply, LayoutOM)
-        Dim _guid = DisableLayout()
-
-        Dim _guid_supply = _supp_layout.DisableLayout
-
-        ' Incomer devices come before supply-side devices.
-        _incomer_devices()
-        _supply_side_devices(_supp_layout, _from_index, _secondary_supply)
-
-        EnableLayout(_guid)
-        _supp_layout.EnableLayout(_guid_supply)
     End Sub
 
     ''' <summary>
@@ -137,23 +84,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
         MyBase.AddFigure()
     End Sub
 
-    Public Sub _RemoveFigure()
-        _source.RemoveFigure()
-    End Sub
-
-
-    ''' <summary>
-    '''Custom management figure removal
-    ''' </summary>
-    Public Overrides Sub RemoveFigure()
-        If _adding_removing_figures Then Return
-        _remove_figures_supplies()
-
-        MyBase.RemoveFigure()
-
-    End Sub
-
-    Public Sub CopySupplySideDevices(_to_swb As SwitchBoardOM)
+    Public Sub CopySupplySideDevices(_to_swb As SwitchBoardOM) Implements Primitives.SwitchBoardOM.CopySupplySideDevices
         For Each swb As SwitchBoardOM In Switchboards
             If swb Is _to_swb Then
                 Dim supply = CType(swb.Supplies(Switchboards.IndexOf(swb)), LayoutOM)
@@ -197,90 +128,6 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
 
     End Sub
 
-    Protected Sub _remove_figures_supplies()
-        If Not _active_switchboard Then Exit Sub
-        _adding_removing_figures = True
-        For i As Integer = 0 To _supplies.Length - 1
-            Dim _cir = TryCast(_supplies(i), SingleSourceOM)
-            ' The active supply keeps its figure; only the other supplies are removed.
-            If _cir IsNot Nothing And Not _cir Is _active_supply._val Then
-                _cir.RemoveFigure()
-
-            End If
-        Next
-        _adding_removing_figures = False
-    End Sub
-
-    Public Overrides ReadOnly Property Cumulative As Algo.Cumulative
-        Get
-            Return Algo._cumulative(Orientation2)
-
-        End Get
-    End Property
-
-    Protected Sub _document_switchboards(_doc As vdDocument)
-    End Sub
-
-    Public Overrides Property Document As vdDocument
-        Get
-            Return MyBase.Document
-        End Get
-        Set(value As vdDocument)
-            ' Guards against the document being set again while switchboards and supplies take it
-            ' on.
-            If _setting_document Then Return
-            Me._setting_document = True
-            MyBase.Document = value
-            _document_switchboards(value)
-            _document_supplies(value)
-
-            Me._setting_document = False
-        End Set
-    End Property
-
-    Public Overridable Sub _document_supplies(doc As vdDocument)
-    End Sub
-
-    Protected Sub _make_layer_inactive_switchboards(_layer As vdLayer)
-        For i As Integer = 0 To _switchboards.Length - 1
-            Dim swb = CType(_switchboards(i), SourceToSupply(Of SourceType, ContainerType))
-            If swb IsNot Nothing AndAlso Not swb._is_active Then swb._source.Layer(False) = _layer
-        Next
-
-        Dim _swb = CType(_switchboard_next._val, SourceToSupply(Of SourceType, ContainerType))
-        If _swb IsNot Nothing AndAlso Not _swb._is_active Then _swb._source.Layer(False) = _layer
-
-        _swb = CType(_switchboard_previous._val, SourceToSupply(Of SourceType, ContainerType))
-        If _swb IsNot Nothing AndAlso Not _swb._is_active Then _swb._source.Layer(False) = _layer
-    End Sub
-
-    Public Overrides Property Layer(Optional _post_op As Boolean = False) As vdLayer
-        Get
-            Return MyBase.Layer()
-        End Get
-        Set(value As vdLayer)
-
-            ' _self_layer stops recursion, and _no_layer turns layer changes off completely.
-            If _self_layer OrElse _no_layer Then Return
-            _check_undo_layer()
-            _self_layer = True
-            MyBase.Layer(_post_op) = value
-            _self_layer = False
-        End Set
-    End Property
-
-    Protected Overrides Function _condition_for_change_of_layer() As Boolean
-        Dim _root_con = _obtain_root_container()
-        Return Not _no_layer AndAlso (_root_con Is Nothing OrElse Not _root_con._changing_active_supply)
-    End Function
-
-    Public Overrides Function _layer_ok() As Boolean
-        Dim _root_con = _obtain_root_container()
-        ' With at most one supply the layer is always acceptable (unless _no_layer); with several,
-        ' not while the root is changing the active supply.
-        Return Not _no_layer AndAlso (_supplies.Count <= 1 OrElse (_root_con Is Nothing OrElse Not _root_con._changing_active_supply))
-    End Function
-
     Protected Property _Layer As vdLayer
         Get
             Return Layer
@@ -291,108 +138,12 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
         End Set
     End Property
 
-    Public Sub MakeLayerForSelf(layer As vdLayer, _post_op As Boolean)
-        MyBase.MakeLayerInternal(layer, _post_op)
-
-        For i As Integer = 0 To _supplies.Length - 1
-            Dim supply = CType(_supplies(i), LayoutOM)
-            If supply Is Nothing Then Continue For
-            ' Only single-source supplies follow this board's layer; other supply kinds keep
-            ' theirs.
-            If TypeOf supply Is SingleSourceOM Then supply.Layer(False) = layer
-        Next
-
-    End Sub
-
-
-    ''' <summary>
-    ''' Walks left through active previous boards, each applying the layer to itself; _inclusive
-    ''' False skips the starting board.
-    ''' </summary>
-    Public Sub _make_layer_from_left(_layer As vdLayer, _post_op As Boolean, Optional _inclusive As Boolean = True)
-        If _inclusive Then MakeLayerForSelf(_layer, _post_op)
-
-
-        If _previous_switchboard._val IsNot Nothing AndAlso Not _get_active_previous() Is Nothing Then _get_active_previous()._make_layer_from_left(_layer, _post_op)
-    End Sub
-
-    Public Sub _make_layer_from_right(_layer As vdLayer, _post_op As Boolean, Optional _inclusive As Boolean = True)
-        If _inclusive Then MakeLayerForSelf(_layer, _post_op)
-        If _next_switchboard._val IsNot Nothing AndAlso Not _get_active_next() Is Nothing Then _get_active_next()._make_layer_from_right(_layer, _post_op)
-    End Sub
-
-    Protected Sub _make_layer_coupled_switchboards(_layer As vdLayer, _post_op As Boolean)
-        If _previous_switchboard._val IsNot Nothing Then _get_active_previous()._make_layer_from_left(_layer, _post_op)
-        If _next_switchboard._val IsNot Nothing AndAlso Not _get_active_next() Is Nothing Then _get_active_next()._make_layer_from_right(_layer, _post_op)
-    End Sub
-
-    Protected Overrides Sub MakeLayerInternal(layer As vdLayer, _post_op As Boolean)
-        ' Guards re-entry while the layer spreads to inactive and coupled switchboards.
-        If _making_layer Then Return
-        _making_layer = True
-        MakeLayerForSelf(layer, _post_op)
-        _make_layer_inactive_switchboards(layer)
-        _make_layer_coupled_switchboards(layer, _post_op)
-        _making_layer = False
-    End Sub
-
 
     Protected Sub _add_to_supply_sbs(supply As LayoutOM, _index As Integer, _from_index As UInteger)
         ' The Integer index is converted to UInteger, which throws OverflowException for a
         ' negative value.
         supply._add_to_supply_sbs(_from_index, _switchboards(CType(_index, UInteger)))
 
-    End Sub
-    Protected Sub _remove_to_supply_sbs(supply As GroupOM, _from_index As UInteger)
-        supply._remove_to_supply_sbs(_from_index)
-    End Sub
-
-
-    ' REMOVE CHANGES
-
-
-    Protected Sub _remove_to_all_supply_sbs()
-        For i As Integer = 0 To _supplies.Length - 1
-            Dim supply = CType(_supplies(i), LayoutOM)
-            If supply IsNot Nothing Then supply._remove_to_supply_sbs(_supplies_indices(i))
-        Next
-    End Sub
-
-    Protected Sub _remove_to_supply_nodes(supply As GroupOM)
-        Dim _treeview As Tree.TreeView = _obtain_tree_view()
-        Dim _supply_circuit As CircuitOM = supply
-        If Not _treeview Is Nothing Then
-            Dim _treenode = _supply_circuit.TreeNode
-
-            ' Removal is requested only when this board is a direct child of the supply's node;
-            ' without a tree view nothing happens.
-            If _treenode.Nodes.IndexOf(TreeNode) <> -1 Then
-                _treeview.RaiseNeedsRemoval(_treenode, TreeNode)
-            End If
-
-        End If
-    End Sub
-
-    ' ADD CHANGES
-
-
-    Protected Overridable Sub _add_supply_to_container(supply As CircuitOM, u As UInteger)
-        _supplies.Q(u, supply)
-    End Sub
-    Protected Sub _add_supply(supply As CircuitOM, u As UInteger)
-        _check_undo()
-        Dim _supp_layout = CType(supply, GroupOM)
-        Dim _phase = supply.Phase
-
-        Dim _change_supply = CType(supply, LayoutOM).Copying
-        ' Orientation is matched only for single sources, and not while this board is copying.
-        If TypeOf supply Is SingleSourceOM And Not Copying Then _make_orientation_same(supply, False, False)
-        ' No resizing while the supply is copying.
-        If Not _change_supply Then _handle_resizing(supply, u)
-        _add_supply_to_container(supply, u)
-
-
-        _add_supply_figure_to_group(supply)
     End Sub
 
     Protected Sub _shift_down_supplies_indices(u As UInteger)
@@ -404,30 +155,6 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
             Arrays._shift_array_down(_supplies_indices, _supplies_indices.Length, u)
         End If
 
-    End Sub
-    Protected Sub _remove_supply_from_root_container(_supply As CircuitOM)
-        If TypeOf _supply Is SingleSourceOM Then
-            Dim _root = _obtain_root_container()
-            Dim _ind = _root.List.IndexOf(_supply)
-            ' Removed only if the root container lists it; this path always calls
-            ' _obtain_root_container and expects a result.
-            If Not _ind = -1 Then _root._RemoveNoLayout(_supply, True)
-
-        End If
-
-    End Sub
-
-
-    Protected Sub _delete_conductor_from_supply(u As UInteger)
-        Source.DeleteConductor(u)
-
-    End Sub
-
-
-    Protected Sub _handle_supply_switchboard(_supply As CircuitOM, u As UInteger)
-        Dim _supply_swb = TryCast(_supply, SwitchBoardOM)
-        ' Only supplies that are switchboards are told about the removal.
-        If _supply_swb IsNot Nothing Then _supply_swb._switchboard_removed_handler(u, Me)
     End Sub
 
 

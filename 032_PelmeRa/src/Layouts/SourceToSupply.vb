@@ -8,9 +8,54 @@ Imports MiviTro.Professional.vdPrimaries
 
 Namespace Layouts
 
-    <Serializable()> Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {Groups.BasicContainer(Of CircuitOM), New})
+    Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {Groups.BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM, System.Runtime.Serialization.ISerializable
+        ' State used across this class's files and declared in none of them.
+        Protected __formerly_extension As Boolean
+        Private __removing_coupled_switchboard As SwitchBoardOM
+        Private _active_supply_index As Ptr(Of Integer)
+        Private _adding_removing_figures As Boolean
+        Private _alignment_threshold As Double
+        Private _central_switchboard As Ptr(Of Boolean)
+        Private _changing_supply As Boolean
+        Private _closed As Ptr(Of Boolean)
+        Private _complete_copy As Object
+        Private _disable_supplies_lock As Guid
+        Private _drawing_conductor As Boolean
+        Private _former_active_switchboard As Ptr(Of SwitchBoardOM)
+        Private _former_index_from_supply As Integer
+        Private _formerly_active_left As Ptr(Of Boolean)
+        Private _formerly_active_right As Ptr(Of Boolean)
+        Private _going_downstream_for_layout_management As Boolean
+        Private _group As vdGroup
+        Private _groups_participating_in_presentation As List(Of GroupOM)
+        Private _layout_manager As Ptr(Of LayoutOM)
+        Private _layout_manager_index As Ptr(Of Integer)
+        Private _layout_manager_supply_index As Ptr(Of Integer)
+        Private _making_layer As Boolean
+        Private _next_switchboard As Ptr(Of SwitchBoardOM)
+        Private _no_layer As Boolean
+        Private _notify_undoredo As Boolean
+        Private _phase_change As Object
+        Private _previous_switchboard As Ptr(Of SwitchBoardOM)
+        Private _raise_draw_conductor_for_movement_preop As raiseDrawConductorForMovementPreop
+        Private _references_configurations As List(Of SwitchesConfigurationItem)()
+        Private _references_configurations_next As List(Of SwitchesConfigurationItem)
+        Private _references_configurations_previous As List(Of SwitchesConfigurationItem)
+        Private _resetting_coords As Boolean
+        Private _resetting_coords_no_order As Boolean
+        Private _self_layer As Boolean
+        Private _self_removal As Boolean
+        Private _setting_document As Boolean
+        Private _setting_manual_mode As Boolean
+        Private _supplies_indices As Object()
+        Private _switchboard_next As Ptr(Of SwitchBoardOM)
+        Private _switchboard_previous As Ptr(Of SwitchBoardOM)
+        Private _switchboards As ContainerType
+        Private _Unused_cells As List(Of Integer)
+        Private _updating_shape As Boolean
+
 
         ''' <summary>
         ''' A Shared field in a generic class is separate for each closed generic type. Entries last
@@ -21,7 +66,7 @@ Namespace Layouts
         Protected WithEvents _supplies As ContainerType
         Protected WithEvents _active_supply As Groups.Ptr(Of LayoutOM)
 
-        Public Function getEffectiveCouplerTreeNodeForLoadCalcs(Optional ByRef _tot_pfc As Integer = -1) As DistributionBoard
+        Public Function getEffectiveCouplerTreeNodeForLoadCalcs(Optional ByRef _tot_pfc As Integer = -1) As DistributionBoard Implements Primitives.SwitchBoardOM.getEffectiveCouplerTreeNodeForLoadCalcs
 
             Dim _l_switchboards As New List(Of SwitchBoardOM)
             _optain_all_coupled_switchboards(_l_switchboards, False, True)
@@ -85,8 +130,8 @@ NEXT_ELEMENT:
             End If
         End Function
 
-        Public Function getClosedDBs() As List(Of ElectricalOMCommon.DistributionBoard)
-            Dim _l As New List(Of ElectricalOMCommon.DistributionBoard)
+        Public Function getClosedDBs() As List(Of ElectricalOMCommon.db) Implements Primitives.SwitchBoardOM.getClosedDBs
+            Dim _l As New List(Of ElectricalOMCommon.db)
             If ActiveSwitchboard IsNot Nothing Then
                 For Each _sw As PelmeRa.SwitchBoardOM In ActiveSwitchboard.Switchboards
                     If _sw IsNot ActiveSwitchboard Then
@@ -102,12 +147,12 @@ NEXT_ELEMENT:
                         End If
                     End If
                 Next
-                Dim _lz As List(Of ElectricalOMCommon.DistributionBoard) = ActiveSwitchboard.getAllSwitchboardsFromCouplersForParallelSelection
+                Dim _lz As List(Of ElectricalOMCommon.db) = ActiveSwitchboard.getAllSwitchboardsFromCouplersForParallelSelection
                 For Each _tnz In _lz
                     ' Second pass: root DBs whose parallel switches include the active switchboard
                     ' are treated as closed to it as well.
                     If _tnz.ExtendedTag IsNot ActiveSwitchboard AndAlso _tnz.Parent Is Nothing Then
-                        If _tnz.ExtendedTag.Supplies(0) IsNot Nothing AndAlso TypeOf (_tnz.ExtendedTag.Supplies(0).TreeNode) Is ElectricalOMCommon.DistributionBoard AndAlso _tnz.ParallelSwitches IsNot Nothing Then
+                        If _tnz.ExtendedTag.Supplies(0) IsNot Nothing AndAlso TypeOf (_tnz.ExtendedTag.Supplies(0).TreeNode) Is ElectricalOMCommon.db AndAlso _tnz.ParallelSwitches IsNot Nothing Then
                             If _tnz.ParallelSwitches.Contains(ActiveSwitchboard.TreeNode) Then
                                 _l.Add(_tnz.ExtendedTag.Supplies(0).TreeNode)
                             End If
@@ -118,7 +163,7 @@ NEXT_ELEMENT:
             Return _l
         End Function
 
-        Public Function getClosedDBsFromSameOrigin() As List(Of ElectricalOMCommon.DistributionBoard)
+        Public Function getClosedDBsFromSameOrigin() As List(Of ElectricalOMCommon.db) Implements Primitives.SwitchBoardOM.getClosedDBsFromSameOrigin
             Dim _l_groups As New List(Of GroupOM)
 
             Dim _cg As GroupOM = Me.Parent
@@ -127,13 +172,13 @@ NEXT_ELEMENT:
                 _cg = _cg.Parent
             End While
 
-            Dim _r As New List(Of ElectricalOMCommon.DistributionBoard)
+            Dim _r As New List(Of ElectricalOMCommon.db)
             If ActiveSwitchboard IsNot Nothing Then
                 For Each _sw As PelmeRa.SwitchBoardOM In ActiveSwitchboard.Switchboards
                     If _sw IsNot ActiveSwitchboard Then
                         Dim index_in_sb = ActiveSwitchboard.Switchboards.IndexOf(_sw)
                         If _sw.GetIsClosedSwitch(index_in_sb) Then
-                            Dim _l_dbs As New List(Of ElectricalOMCommon.DistributionBoard)
+                            Dim _l_dbs As New List(Of ElectricalOMCommon.db)
                             Dim _cc As GroupOM = TryCast(ActiveSwitchboard.Supplies(index_in_sb), GroupOM)
                             ' This walks up from the closed supply and collects DB nodes until it
                             ' reaches an ancestor shared with this board. The shared ancestor
@@ -158,8 +203,8 @@ NEXT_ELEMENT:
             Return _r
         End Function
 
-        Public Function HasParallelActiveSource(active_source As supply) As Boolean
-            Dim _l As New List(Of ElectricalOMCommon.DistributionBoard)
+        Public Function HasParallelActiveSource(active_source As supply) As Boolean Implements Primitives.SwitchBoardOM.HasParallelActiveSource
+            Dim _l As New List(Of ElectricalOMCommon.db)
             If ActiveSwitchboard IsNot Nothing Then
                 For Each _sw As PelmeRa.SwitchBoardOM In ActiveSwitchboard.Switchboards
                     If _sw IsNot ActiveSwitchboard Then
@@ -181,89 +226,6 @@ NEXT_ELEMENT:
             End If
             Return False
         End Function
-
-        ''' <summary>
-        ''' No return type is declared, so this returns Nothing as Object. Nothing happens unless
-        ''' some switchboard's tree node is db.
-        ''' </summary>
-        Public Function UpdateSupplyFromTreeNode(db As DistributionBoard)
-            Dim _sb As SwitchBoardOM = Nothing
-
-            For Each _sbtest In Switchboards
-                If _sbtest IsNot Nothing AndAlso _sbtest.TreeNode Is db Then
-                    _sb = _sbtest
-                    Exit For
-                End If
-            Next
-            If _sb IsNot Nothing Then
-                Dim l_supply_index = Switchboards.IndexOf(_sb)
-                ' The switchboard slot index is not the drawing line index. SuppliesIndexes
-                ' translates between them.
-                Dim line_index = Me.SuppliesIndexes(l_supply_index)
-                CType(Me.ActiveSupply.Internal, VDFTypes.MultiPowerSource).install_conductor(line_index, db.CableLabelForSchematic, Nothing, db)
-                ' The conductor is installed on the line before the CPD and RCD, and the
-                ' switchboard is regrown last.
-                If db.useCPD Then
-                    CType(Me.Supplies(l_supply_index), LayoutOM)._install_protective_device_cpd(db, line_index, Nothing, Nothing)
-                End If
-                If db.use_rcd Then
-                    CType(Me.Supplies(l_supply_index), LayoutOM)._install_protective_device_rcd(db, line_index, Nothing, Nothing)
-                End If
-
-                _sb.Regrow()
-            End If
-        End Function
-
-        Public Function getConnectedSuppliesColors() As List(Of ArrayList)
-            Dim _l_arrays As New List(Of ArrayList)
-            For _index As Integer = 0 To Switchboards.Length - 1
-                If Switchboards(_index) IsNot Nothing Then
-                    If Supplies(_index) IsNot Nothing Then
-                        Dim _cc = Supplies(_index)
-                        If TypeOf (_cc) Is GroupOM AndAlso TypeOf (_cc.TreeNode) Is DistributionBoard Then
-                            Dim _db As DistributionBoard = _cc.TreeNode
-                            For Each _t In _db.Nodes
-                                Dim _tz As Tree.TreeNode = _t
-                                ' A spare that a switchboard occupies is resolved to that
-                                ' switchboard's node so it can match. The colour is still read
-                                ' from the spare itself.
-                                If TypeOf (_t) Is spare Then
-                                    With CType(_t, spare)
-                                        If .OccupiedBySwitchboard Then
-                                            _tz = .Switchboard.Treenode
-                                        End If
-                                    End With
-                                End If
-                                If _tz Is Switchboards(_index).TreeNode AndAlso TypeOf (_tz) Is DistributionBoard Then
-                                    ' Each entry is a two-item list: the supplying DB, then the
-                                    ' colour.
-                                    Dim _ar As New ArrayList
-                                    _ar.Add(_db)
-                                    _ar.Add(CType(_t, element).Color)
-                                    _l_arrays.Add(_ar)
-                                End If
-                            Next
-                        End If
-                    End If
-                End If
-            Next
-            Return _l_arrays
-        End Function
-
-        Public ReadOnly Property IsImediatedCouplingSection As Boolean Implements SwitchBoardOM.IsImediatedCouplingSection
-            Get
-                ' True only when coupled, side B is hidden and there is exactly one module.
-                If (IsCoupled AndAlso Not Internal._side_b_visible = vdFigure.VisibilityEnum.Visible) AndAlso Switchboards._ModulesCount = 1 Then
-                    Return True
-                Else
-                    Return False
-                End If
-            End Get
-        End Property
-
-
-        Public Sub CheckFixLayoutManager(Optional force As Boolean = False)
-        End Sub
 
         ''' <summary>
         ''' The walk goes left through the previous links until it reaches the leftmost section,
@@ -313,16 +275,6 @@ NEXT_ELEMENT:
             End If
         End Sub
 
-        Public Sub _condition_for_sections()
-            For Each _sb In Switchboards
-                For Each _s In CType(_sb, SwitchBoardOM).Supplies
-                    If TypeOf (_s) Is BusBarTrunkingSectionOM Then
-                        CType(_s, BusBarTrunkingSectionOM).HasOccupiedSupplyBySwitchboard = False
-                    End If
-                Next
-            Next
-        End Sub
-
         Public Function GetIsClosedSwitch(index As UInteger) As Boolean Implements SwitchBoardOM.GetIsClosedSwitch
             If index < _switchboards.Length Then
                 Dim _sb As SwitchBoardOM = TryCast(_switchboards(index), SwitchBoardOM)
@@ -336,70 +288,11 @@ NEXT_ELEMENT:
             End If
             Return Internal._find_switch_closed(index)
         End Function
-
-
-        Protected Overrides Sub _force_normal_layout_post_op()
-            Dim _gr = _effective_group()
-            Dim _l As LeveledOM = TryCast(_obtain_upstream_db(), LeveledOM)
-            ' Untethering needs an effective group and an upstream leveled DB that has at least
-            ' one level.
-            If _gr IsNot Nothing AndAlso _l IsNot Nothing AndAlso _l.NumberOfLevels > 0 Then
-                _handle_untether_internal()
-            End If
-        End Sub
-        Public ReadOnly Property FormerIndexFromSupply As UInteger
+        Public ReadOnly Property FormerIndexFromSupply As UInteger Implements Primitives.SwitchBoardOM.FormerIndexFromSupply
             Get
                 Return _former_index_from_supply
             End Get
         End Property
-        Protected Overrides Sub _post_modify_conductor_op()
-            ' The base step runs first, and only then are the supplies replaced.
-            MyBase._post_modify_conductor_op()
-            _replace_supplies(True, False)
-        End Sub
-
-        Public Function _number_of_switches() As Integer
-            Dim _r As Integer
-            Dim _core_supply As LayoutOM
-            For _i As Integer = 0 To _supplies.Length - 1
-                _core_supply = _supplies(_i)
-                ' Empty slots and single-source supplies do not count as switches, so the result
-                ' can be zero.
-                If _core_supply IsNot Nothing AndAlso Not TypeOf (_core_supply) Is SingleSourceOM Then
-                    _r += 1
-                End If
-            Next
-            Return _r
-        End Function
-
-        Public Function _number_of_switches_incl() As Integer
-
-            Dim _r As Integer = _number_of_switches()
-            Dim _l As SwitchBoardOM = _get_active_next()
-            If _l IsNot Nothing Then
-                ' Sums the switch counts along the chain of active next switchboards.
-                _r += _l._number_of_switches_incl()
-            End If
-
-            Return _r
-        End Function
-
-        Protected Overrides Sub _reorientate_to_parent()
-            Dim _l_super = _layout_manager._val
-            ' A single-source layout manager has no sides to match, so orientation is left alone.
-            If Not TypeOf (_l_super) Is SingleSourceOM Then
-                Dim _f As VDFTypes.FeederSide = _l_super._side(_l_super._index_of(_switchboards(_layout_manager_supply_index._val)))
-                If Not Me.Orientation2.GetType Is _l_super.T(_f).GetType Then
-                    _l_super._make_orientation_same(Me, _f = VDFTypes.FeederSide.Two, False)
-                End If
-            End If
-        End Sub
-
-        Protected Overrides Function _exceptional_treatment_for_way(_circuit As CircuitOM) As Object
-            ' The active next and previous circuits are the coupler links, and they get the
-            ' exceptional way treatment.
-            Return _circuit Is _get_active_next() OrElse _circuit Is _get_active_previous()
-        End Function
 
         Public Function _is_tie_end() As Boolean
             Dim _rt As RootContainer = _obtain_root_container()
@@ -421,7 +314,7 @@ NEXT_ELEMENT:
             End If
         End Function
 
-        Public Overrides Function _allow_change_to_way(_element As element) As Boolean
+        Public Overrides Function _allow_change_to_way(_element As element) As Boolean Implements Primitives.LayoutOM._allow_change_to_way
             Dim _tag As Object = CType(_element, Tree.TreeNode).ExtendedTag
             ' Ways that lead to the active next or previous switchboard are couplers and cannot be
             ' changed.
@@ -431,19 +324,12 @@ NEXT_ELEMENT:
                 Return True
             End If
         End Function
-
-        Public Overrides ReadOnly Property Coupled As Boolean
-            Get
-                ' Always False here. Use IsCoupled for the computed coupling state.
-                Return False
-            End Get
-        End Property
         ''' <summary>
         ''' With True/False flags this reduces to: coupled if _coupled_after or _coupled_previously
         ''' is set, or if the active switchboard is the next or previous one. Any exception while
         ''' reading these gives False.
         ''' </summary>
-        Public Overrides ReadOnly Property IsCoupled As Boolean
+        Public Overrides ReadOnly Property IsCoupled As Boolean Implements SwitchBoardOM.IsCoupled
             Get
                 Try
                     If _coupled_after = False Then
@@ -467,66 +353,6 @@ NEXT_ELEMENT:
                     Return False
                 End Try
             End Get
-        End Property
-
-        Public Function getThePatentCoupledSwitchboard() As SwitchBoardOM
-            Dim _l_switchboards As New List(Of SwitchBoardOM)
-            Dim _dummy As Boolean
-            ' _dummy starts False, so the collection begins with the leftward walk.
-            _optain_all_coupled_switchboards(_l_switchboards, _dummy, True)
-            Dim _r As CircuitOM = Me
-            If TypeOf (Me.ActiveSupply) Is SwitchBoardOM Then
-                Dim _circuit As CircuitOM = Me.ActiveSupply
-                ' Climbs the ActiveSupply chain while each step is still in the coupled set. The
-                ' result is the topmost such switchboard, or Me if there is none.
-                While _l_switchboards.Contains(_circuit)
-                    _r = _circuit
-
-                    If TypeOf (CType(_circuit, SwitchBoardOM).ActiveSupply) Is SwitchBoardOM Then
-                        _circuit = CType(_circuit, SwitchBoardOM).ActiveSupply
-                    Else
-                        Exit While
-                    End If
-                End While
-            End If
-            Return _r
-        End Function
-
-        Public Overrides Property Source As Object
-            Get
-                Dim _cs = ActiveSwitchboard
-                ' Reading follows the active switchboard when it is another board. Writing always
-                ' sets this board's own source.
-                If _cs IsNot Me AndAlso _cs IsNot Nothing Then
-                    Return ActiveSwitchboard.Source
-                End If
-                Return MyBase.Source
-            End Get
-            Set(value As Object)
-                MyBase.Source = value
-            End Set
-        End Property
-
-        Public Overrides Property Conductor(index As UInteger) As ConductorOM
-            Get
-                Dim _cs = ActiveSwitchboard
-                ' The getter reads through the active switchboard's default indexer.
-                If ActiveSwitchboard IsNot Nothing AndAlso _cs IsNot Me Then
-                    Return ActiveSwitchboard(index)
-                End If
-                Return MyBase.Conductor(index)
-            End Get
-            Set(value As ConductorOM)
-                Dim _cs = ActiveSwitchboard
-                ' Writes for another active switchboard go to its Source and skip the undo check
-                ' made below.
-                If ActiveSwitchboard IsNot Nothing AndAlso _cs IsNot Me Then
-                    ActiveSwitchboard.Source.Conductor(index) = value
-                    Exit Property
-                End If
-                _check_undo()
-                MyBase.Conductor(index) = value
-            End Set
         End Property
     End Class
 End Namespace

@@ -6,7 +6,7 @@ Imports MiviTro.Professional.vdObjects
 
 Namespace Layouts
 
-    <Serializable> Partial Public Class SourceToSupply(Of SourceType As {New, Class, FeederOM}, ContainerType As {New, BasicContainer(Of CircuitOM)})
+    Partial Public Class SourceToSupply(Of SourceType As {New, Class, FeederOM}, ContainerType As {New, BasicContainer(Of CircuitOM)})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM, Runtime.Serialization.ISerializable
 
@@ -106,11 +106,6 @@ Namespace Layouts
         End Sub
 
 #Region "Switchboard"
-        Public Function Open(ByVal u As UInt32) As Boolean
-            ' Callers count u after the atoms, so the slot is u minus Atoms.Length. With 3 atoms,
-            ' u = 5 addresses slot 2.
-            Return Internal._switch_open(u - Me.Atoms.Length)
-        End Function
 
         Public Sub MakeClosedAdjusted(ByVal u As UInt32, Optional ByVal for_parallel As Boolean = False, Optional ByVal for_make_orphand As Boolean = False) Implements SwitchBoardOM.MakeClosedAdjusted
             ' The flag stays True for the whole close, including undo recording and figure
@@ -133,14 +128,6 @@ Namespace Layouts
 
 #Region "VDGroup Adding & Removing Methods"
 
-        Protected Sub _remove_figure_to_vdgroup()
-            _LRemoveItem(Internal, New List(Of Object))
-        End Sub
-
-        Protected Sub _add_figure_to_vdgroup()
-            _check_undo_vdgroup()
-            Me._RAddItem(Internal, Nothing)
-        End Sub
 
 #End Region
 
@@ -162,12 +149,6 @@ Namespace Layouts
             End If
         End Sub
 
-        Protected Sub _remove_to_layout_manager()
-            ' Without a layout manager there is nothing to remove.
-            If Me._layout_manager._val Is Nothing Then Exit Sub
-            Me._layout_manager._val._RemoveSwitchboard(Me._layout_manager_index._val, True)
-        End Sub
-
         Protected Sub _make_open(ByVal _other_board As SwitchBoardOM, ByVal following_path As Boolean)
 
             Me._check_undo()
@@ -175,24 +156,10 @@ Namespace Layouts
 
         End Sub
 
-        Protected Sub _add_to_layout_manager()
-            ' Without a layout manager there is nothing to register.
-            If Me._layout_manager._val Is Nothing Then Exit Sub
-            Me._layout_manager._val._AddSwitchboard(Me, Me._layout_manager_index._val, False)
-        End Sub
-
 #End Region
 
 #Region "_optain_reach_process"
 
-        Public Sub _pre_make_closed_other_op()
-            Me._check_undo()
-            ' The source is moved to the layer's document before the board is added to the layout
-            ' manager.
-            Me.Source.Document = CType(Me.Layer(False), vdBaseObject).Document
-            Me.RetainOrientation = True
-            Me._add_to_layout_manager()
-        End Sub
 
         Protected Sub _activate_passage(ByVal _supply As SwitchBoardOM)
             Me._check_undo()
@@ -221,7 +188,7 @@ Namespace Layouts
 
         End Sub
 
-        Public Overridable Sub MakeClosedOtherSwitchboard(ByVal u As UInteger)
+        Public Overridable Sub MakeClosedOtherSwitchboard(ByVal u As UInteger) Implements Primitives.SwitchBoardOM.MakeClosedOtherSwitchboard
 
             Me._check_undo()
             'make sure that this switchboard was already added to the layout manager

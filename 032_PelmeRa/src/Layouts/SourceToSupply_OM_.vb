@@ -5,44 +5,11 @@ Imports PelmeRa.Elements
 
 Namespace Layouts
 
-    <Serializable()> Partial Public Class SourceToSupply(Of SourceType As {Class, New, FeederOM}, ContainerType As {Groups.BasicContainer(Of CircuitOM), New})
+    Partial Public Class SourceToSupply(Of SourceType As {Class, New, FeederOM}, ContainerType As {Groups.BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM
 #Region "Public Layout Manipulation Interfaces"
 
-
-        Public Overridable Sub InstallExternalDeviceAt(ByVal device As VDFTypes.Device, ByVal index As Integer, ByVal lindex As UInt32)
-            ' Undo state is checked before the layout changes; the helper called next checks it
-            ' again.
-            _check_undo()
-            ' The device is cloned, so the board never holds the caller's instance; installing the
-            ' same device twice gives two independent copies.
-            _InstallExternalDeviceAt(device.Clone, index, lindex)
-        End Sub
-
-        Public Overridable Sub RemoveDeviceAt(ByVal index As Integer, ByVal lindex As UInt32)
-            _check_undo()
-            _RemoveDeviceAt(index, lindex)
-        End Sub
-
-        Public Overridable Sub RemoveExternalDeviceAt(ByVal index As Integer, ByVal lindex As UInt32)
-            _check_undo()
-            _RemoveExternalDeviceAt(index, lindex)
-        End Sub
-
-        Public Overridable Sub RemoveCPD(ByVal index As Integer, ByRef lindex As Object, ByRef _label_properties As LabelProperties)
-            _check_undo()
-            ' Always removes from the circuit side at level 0. lindex and the label properties are
-            ' passed by reference, so values set by the base call reach the caller.
-            MyBase.RemoveCPD(index, lindex, FeederSide.One, 0, _label_properties)
-        End Sub
-
-        Public Overridable Sub RemoveRCD(ByVal index As Integer, ByRef lindex As Object, ByRef _label_properties As LabelProperties)
-            _check_undo()
-            ' Same rule as RemoveCPD: circuit side, level 0, with by-reference arguments written
-            ' back to the caller.
-            MyBase.RemoveRCD(index, lindex, FeederSide.One, 0, _label_properties)
-        End Sub
         'end of public layout manipulation--------------------------------------------------------------------------------------------------------------
 
         Public Overridable Sub InstallDevice(ByVal device As VDFTypes.Device, ByVal _grip_selection() As Object)
@@ -56,56 +23,6 @@ Namespace Layouts
             _check_undo()
             Me._InstallExternalDevice(device.Clone, _grip_selection(1))
         End Sub
-
-        Public Overridable Sub InstallDeviceAt(ByVal device As VDFTypes.Device, ByVal _grip_selection() As Object)
-            _check_undo()
-            Me._InstallDeviceAt(device.Clone, _grip_selection(1), _grip_selection(2))
-        End Sub
-
-        Public Overridable Sub InstallExternalDeviceAt(ByVal device As VDFTypes.Device, ByVal _grip_selection() As Object)
-            _check_undo()
-            Me._InstallExternalDeviceAt(device.Clone, _grip_selection(1), _grip_selection(2))
-        End Sub
-
-        Public Overridable Sub RemoveDeviceAt(ByVal _grip_selection() As Object)
-            _check_undo()
-            _RemoveDeviceAt(_grip_selection(1), _grip_selection(2))
-        End Sub
-
-        Public Overridable Sub RemoveExternalDeviceAt(ByVal _grip_selection() As Object)
-            _check_undo()
-            _RemoveExternalDeviceAt(_grip_selection(1), _grip_selection(2))
-        End Sub
-
-        Public Overridable Sub ChangeDeviceLabelOrientationAt(ByVal _grip_selection() As Object)
-            _check_undo()
-            _ChangeDeviceLabelOrientationAt(_grip_selection(1), _grip_selection(2))
-        End Sub
-
-        Public Overridable Sub ChangeExternalDeviceLabelOrientationAt(ByVal _grip_selection() As Object)
-            _check_undo()
-            _ChangeExternalDeviceLabelOrientationAt(_grip_selection(1), _grip_selection(2))
-        End Sub
-
-        Public Overrides Sub MoveDeviceLabelAt(ByVal _grip_selection() As Object, ByVal _cursor_pos As gPoint)
-            _check_undo()
-            _MoveDeviceLabelAt(_grip_selection(1), _grip_selection(2), _cursor_pos)
-        End Sub
-
-        Public Overrides Sub MoveExternalDeviceLabelAt(ByVal _grip_selection() As Object, ByVal _cursor_pos As gPoint)
-            _check_undo()
-            _MoveExternalDeviceLabelAt(_grip_selection(1), _grip_selection(2), _cursor_pos)
-        End Sub
-
-        Public Overrides Function DeviceLabelLocation(ByVal _grip_selection() As Object) As Object
-            _check_undo()
-            Return _DeviceLabelLocation(_grip_selection(1), _grip_selection(2))
-        End Function
-
-        Public Overrides Function ExternalDeviceLabelLocation(ByVal _grip_selection() As Object) As Object
-            _check_undo()
-            Return _ExternalDeviceLabelLocation(_grip_selection(1), _grip_selection(2))
-        End Function
 
         ''' <summary>
         ''' Runs after every supply-side install or removal, never after a circuit-side one.
@@ -182,66 +99,6 @@ Namespace Layouts
                 _supply_side_devices_post_op()
             End If
         End Sub
-
-        Public Overridable Sub _ChangeExternalDeviceLabelOrientationAt(ByVal index As Integer, ByVal lindex As UInt32)
-            _check_undo()
-            Dim _atoms_len As UInt32 = Me.Atoms.Length
-            If index < _atoms_len Then
-                ' Label changes only touch the source and do not run the supply post-operation, so
-                ' supplies keep their positions.
-                Me.Source.ChangeExternalDeviceLabelOrientationAt(index, lindex)
-            Else
-                Me.Source.ChangeExternalDeviceLabelOrientationAt(index - _atoms_len, lindex, FeederSide.Two)
-            End If
-        End Sub
-
-        Public Overridable Sub _ChangeDeviceLabelOrientationAt(ByVal index As Integer, ByVal lindex As UInt32)
-            _check_undo()
-            Dim _atoms_len As UInt32 = Me.Atoms.Length
-            If index < _atoms_len Then
-                Me.Source.ChangeDeviceLabelOrientationAt(index, lindex)
-            Else
-                Me.Source.ChangeDeviceLabelOrientationAt(index - _atoms_len, lindex, FeederSide.Two)
-            End If
-        End Sub
-
-        Public Overridable Sub _MoveExternalDeviceLabelAt(ByVal index As Integer, ByVal lindex As UInt32, ByVal _cursor_pos As gPoint)
-            _check_undo()
-            Dim _atoms_len As UInt32 = Me.Atoms.Length
-            If index < _atoms_len Then
-                Me.Source.MoveExternalDeviceLabelAt(index, lindex, _cursor_pos)
-            Else
-                Me.Source.MoveExternalDeviceLabelAt(index - _atoms_len, lindex, _cursor_pos, FeederSide.Two)
-            End If
-        End Sub
-
-        Public Overridable Sub _MoveDeviceLabelAt(ByVal index As Integer, ByVal lindex As UInt32, ByVal _cursor_pos As gPoint)
-            _check_undo()
-            Dim _atoms_len As UInt32 = Me.Atoms.Length
-            If index < _atoms_len Then
-                Me.Source.MoveDeviceLabelAt(index, lindex, _cursor_pos)
-            Else
-                Me.Source.MoveDeviceLabelAt(index - _atoms_len, lindex, _cursor_pos, FeederSide.Two)
-            End If
-        End Sub
-
-        Public Overridable Function _DeviceLabelLocation(ByVal index As Integer, ByVal lindex As UInt32) As Object
-            _check_undo()
-            Dim _atoms_len As UInt32 = Me.Atoms.Length
-            If index < _atoms_len Then
-                Return Internal._device_label_location(index, lindex, FeederSide.One)
-            End If
-            Return Internal._device_label_location(index - _atoms_len, lindex, FeederSide.Two)
-        End Function
-
-        Public Overridable Function _ExternalDeviceLabelLocation(ByVal index As Integer, ByVal lindex As UInt32) As Object
-            _check_undo()
-            Dim _atoms_len As UInt32 = Me.Atoms.Length
-            If index < _atoms_len Then
-                Return Internal._external_device_label_location(index, lindex, FeederSide.One)
-            End If
-            Return Internal._external_device_label_location(index - _atoms_len, lindex, FeederSide.Two)
-        End Function
 
         Public Overridable Sub _RemoveExternalDeviceAt(ByVal index As Integer, ByVal lindex As UInt32)
             _check_undo()
@@ -343,37 +200,6 @@ Namespace Layouts
             Update()
         End Sub
 
-        Protected Sub _add_supplies_boxes(ByVal _b As Box, ByVal _b_for_conductors As Box, ByVal _b_no_incomer As Box)
-            ' Only supplies that are SingleSourceOM contribute bounds; other supply kinds are
-            ' skipped. Each box is added to all three bounds, so the conductor and no-incomer
-            ' boxes also cover the supplies.
-            For Each _cpd As CircuitOM In _supplies
-                If TypeOf (_cpd) Is SingleSourceOM Then
-                    Dim _cpd_box As Box = _cpd.BoundingBox
-                    _b.AddBox(_cpd_box)
-                    _b_for_conductors.AddBox(_cpd_box)
-                    _b_no_incomer.AddBox(_cpd_box)
-                End If
-            Next
-        End Sub
-        Protected Sub _add_supplies_boxes(ByVal _b As Box)
-            For Each _cpd As CircuitOM In _supplies
-                If TypeOf (_cpd) Is SingleSourceOM Then
-                    Dim _cpd_box As Box = _cpd.BoundingBox
-                    _b.AddBox(_cpd_box)
-                End If
-            Next
-        End Sub
-        Protected Overrides Sub _add_circuits_boxes(ByVal _b As Box, ByVal _b_for_conductors As Box, ByVal _b_no_incomer As Box)
-            ' The base adds the circuit bounds first, and the supply bounds then extend them.
-            MyBase._add_circuits_boxes(_b, _b_for_conductors, _b_no_incomer)
-            Me._add_supplies_boxes(_b, _b_for_conductors, _b_no_incomer)
-        End Sub
-
-        Public Sub _install_closed_coupler()
-            Internal._make_coupler_closed()
-        End Sub
-
 #Region "switchboard relative"
 
         Public Overrides Property BoundingBox() As MiviTro.Geometry.Box
@@ -408,13 +234,13 @@ Namespace Layouts
             End Set
         End Property
 #End Region
-        Public Overrides Sub _notify_vdgroups()
+        Public Overrides Sub _notify_vdgroups() Implements Primitives.CircuitOM._notify_vdgroups
             ' Notifies the layout manager when one is attached, then always updates this board's
             ' own group.
             If Me.LayoutManager IsNot Nothing Then Me.LayoutManager._update_shape_to_vdgroup(Me)
             Me._update_shape_to_vdgroup_internal(Me)
         End Sub
-        Public Overrides Sub _update_shape_to_vdgroup(ByVal _circuit As Primitives.CircuitOM)
+        Public Overrides Sub _update_shape_to_vdgroup(ByVal _circuit As Primitives.CircuitOM) Implements Primitives.GroupOM._update_shape_to_vdgroup
             ' Guards against re-entry. If the layout manager or the internal update calls back
             ' into this method, the nested call returns at once. The flag is cleared only after
             ' both updates finish.
@@ -425,7 +251,7 @@ Namespace Layouts
             _updating_shape = False
         End Sub
 
-        Public Overrides Sub _update_leveled_shapes_to_vdgroup(ByVal _circuit As Primitives.CircuitOM, ByVal _levels As System.Collections.Generic.Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder))
+        Public Overrides Sub _update_leveled_shapes_to_vdgroup(ByVal _circuit As Primitives.CircuitOM, ByVal _levels As System.Collections.Generic.Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder)) Implements Primitives.GroupOM._update_leveled_shapes_to_vdgroup
             ' Same re-entry guard, sharing the flag with the single-circuit update, so neither can
             ' start while the other is running.
             If _updating_shape Then Return
@@ -458,23 +284,13 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Overrides Sub BoxDisplacement(ByVal gp As MiviTro.Geometry.gPoint)
+        Public Overrides Sub BoxDisplacement(ByVal gp As MiviTro.Geometry.gPoint) Implements Primitives.GroupOM.BoxDisplacement
             ' Boards that are not active ignore displacement requests and leave the group in
             ' place.
             If Not Me._active_switchboard Then Return
             Me._check_undo_groupboxes()
             MyBase.BoxDisplacement(gp)
         End Sub
-
-        Public Overrides Function clone() As ExposedOM
-            ' Copies the whole board through the copy constructor; clone_no_children uses the
-            ' InitializationMethod.Normal constructor instead.
-            Return New SourceToSupply(Of SourceType, ContainerType)(Me)
-        End Function
-
-        Public Overrides Function clone_no_children() As ExposedLayoutOM
-            Return New SourceToSupply(Of SourceType, ContainerType)(Me, InitializationMethod.Normal)
-        End Function
 
     End Class
 End Namespace

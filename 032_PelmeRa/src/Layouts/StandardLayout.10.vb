@@ -14,36 +14,8 @@ Namespace Layouts
     ''' top. While outgoing will result in a increased in device index, which will be from top to bottom which order is reversed.
     ''' So sin12, is rst, yellow, red, blue. While sout 1 2 would be yellow red blue.
     ''' </summary>
-    <System.Serializable()> Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
+    Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
         Inherits BasicLayout(Of SourceType)
-
-        ''' <summary>
-        ''' When the indexes are changed
-        ''' </summary>
-        ''' <param name="_old">The old index</param>
-        ''' <param name="_new">The new index</param>
-        Public Overridable Sub Kind(ByVal _old As UInt32, ByVal _new As UInt32)
-            'WARNING: the order at which you do are very important.
-            If _old = _new Or Copying Then Exit Sub
-            ' Both codes nonzero means the block is only rearranged; a zero on either side
-            ' rebuilds the db instead.
-            If _old > 0 And _new > 0 Then
-                ReorderElements(_old, _new, True)
-            Else
-                RecreateDB(_new, False)
-            End If
-        End Sub
-
-        ''' <summary>
-        ''' Erases the current conductor configuration on the neutral if any
-        ''' </summary>
-        ''' <remarks></remarks>
-        Public Overridable Sub SetEmptyForNeutral()
-            ' The ways are drawn again before the document redraw so the neutral shows its current
-            ' state.
-            Internal._draw_ways()
-            Document.Redraw(True)
-        End Sub
 
         ''' <summary>
         ''' Creates
@@ -88,76 +60,6 @@ Namespace Layouts
                 Return _new_index
             End If
         End Function
-
-        ''' <summary>
-        ''' Reorders the device block when the device is being incoming or outgoing
-        ''' </summary>
-        ''' <remarks></remarks>
-        Public Overrides Sub ReorderElements()
-            _check_undo()
-            Dim _result = TryCast(Atoms, ContainerPair(Of CircuitOM))
-            Dim _result2 = TryCast(Atoms, WaysContainerPair(Of CircuitOM))
-            'retains orientation
-            'gets all innerdata information
-            Dim _group = Internal
-            ' Taken before the devices are removed, since the copies below read from it.
-            Dim _clone = _group._clone
-            Dim _tlocs = _position_information(False)
-            Dim _root As RootContainer = _obtain_root_container()
-            Dim sent_for_layout As New List(Of CircuitOM)
-            ' Removed from the root before rearranging and added back after coordinates are reset.
-            _root._remove_group_all_below(Me)
-            'Remove everything else
-            _group._remove_all_devices()
-            ' The containers are emptied so every circuit is queued again only at its new index.
-            Atoms.Clear()
-            ManagedSwitchboards.Clear()
-            AllSwitchboards.Clear()
-            For Each _info In _tlocs
-                Dim _circuit = _info._circuit
-                If _circuit Is Nothing Then Continue For
-                _circuit.IsManualMode = False
-                Dim _player As LayoutOM = TryCast(_circuit, LayoutOM)
-                Dim _old_index As UInt32 = _info._index
-                Dim _old_side As FeederSide = _info._side
-                Dim _old_internal As UInt32 = _info._internal_index
-                Dim _tree_node = _circuit.TreeNode
-                ' The new index comes from the circuit's place in the tree, not from its old slot.
-                Dim _new_index As UInt32 = _find_real_index_from_node_index(_tree_node, TreeNode)
-                Dim _new_internal As UInt32 = _internal_index(_new_index)
-                Dim _new_side As FeederSide = _side(_new_index)
-                'changed for revision
-                If _old_side = _new_side Then
-                    sent_for_layout.Add(_circuit)
-                ElseIf Not _player Is Nothing AndAlso Not _player.Orientation.GetType = Orientation(_info._index).GetType Then
-                    sent_for_layout.Add(CType(_player, CircuitOM))
-                End If
-                Atoms.Q(_new_index, _circuit)
-                'copy devices at from old to new.
-                'get phase indexes
-                For Each _j In _phase_indexes(_circuit.Phase)
-                    ' Each phase offset is copied, so a three phase circuit moves all its internal
-                    ' slots.
-                    Internal._copy_devices_at(_clone, _old_internal + _j, _new_internal + _j, _old_side, _new_side, False, False, True)
-                Next
-                Dim _player_2 As LayoutOM = TryCast(_info._circuit, LayoutOM)
-                _circuit.IsManualMode = False
-                If Not _player_2 Is Nothing Then _player_2._remove_conductor_padding(Me, _info._index)
-            Next
-            _padding_adjustment_handler()
-            Atoms._reset_coords_no_order(0, Nothing)
-            _add_group_coord_below(Nothing)
-            _add_group_all_below()
-            ReorientateDependentsRestricted(sent_for_layout)
-            'Reposition the Origin
-            Regrow()
-            'move origin accordingly
-            If Not Group Is Nothing Then
-                ' An acting extension raises NeedLayout instead of handing itself to the group.
-                If Not _acting_extension Then Group._SendForLayout(Me) Else RaiseNeedLayout()
-            End If
-            CType(TreeNode, ElectricalOMCommon.db)._FixDBWays(False)
-        End Sub
 
         ''' <summary>
         ''' Assumes that _old was already moved to new
@@ -285,18 +187,6 @@ Namespace Layouts
                 If Not _acting_extension Then Group._SendForLayout(Me) Else RaiseNeedLayout()
             End If
             CType(TreeNode, ElectricalOMCommon.db)._FixDBWays(False)
-        End Sub
-
-        Protected Shared Sub _copy_vdgroup_items_to(ByVal _from As vdGroup, ByVal _to As vdGroup, Optional ByVal _excluded As vdFigure = Nothing)
-            For Each lc In _from
-                ' Only the excluded figure itself is skipped, compared by reference.
-                If lc Is _excluded Then Continue For
-                _to.AddItem(CType(lc, vdFigure))
-            Next
-        End Sub
-
-        Protected Overridable Sub _prepare_for_recreation()
-
         End Sub
 
         Protected Overridable Sub _move_board_to_location(ByVal _board As LayoutOM)

@@ -4,10 +4,10 @@ Imports PelmeRa.Elements
 Imports PelmeRa.Primitives
 Imports PelmeRa.Schematic
 Imports PelmeRa.VDFTypes
-Imports Algo
+Imports PelmeRa.Layouts.Algo
 
 Namespace Layouts
-    <System.Serializable()>
+    
     Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
         Inherits BasicLayout(Of SourceType)
 
@@ -323,15 +323,6 @@ Namespace Layouts
         Public Sub New(info As System.Runtime.Serialization.SerializationInfo, context As System.Runtime.Serialization.StreamingContext)
             MyBase.New(info, context)
         End Sub
-
-        Public Sub New(Doc As Object)
-            MyBase.New(Doc)
-
-            ' The source figure takes the orientation of Internal. The overload with _T1 uses the
-            ' given orientation instead, and the copy constructors leave the figure unchanged.
-            Source.LayoutDependentFigure(Orientation2)
-
-        End Sub
         Public Sub New()
             MyBase.New()
             Source.LayoutDependentFigure(Orientation2)
@@ -340,19 +331,6 @@ Namespace Layouts
         Public Sub New(source_kind As String)
             MyBase.New(source_kind)
             Source.LayoutDependentFigure(Orientation2)
-        End Sub
-        Public Sub New(source_kind As String, _T1 As Algo.Relative)
-            MyBase.New(source_kind)
-            Source.LayoutDependentFigure(_T1)
-        End Sub
-
-        Public Sub New(cp As StandardLayout(Of SourceType))
-            MyBase.New(cp)
-        End Sub
-
-
-        Public Sub New(cp As StandardLayout(Of SourceType), _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
         End Sub
 
 
@@ -367,14 +345,6 @@ Namespace Layouts
                 Return _mirror(Orientation2)
             End Get
         End Property
-
-
-        ''' <summary>
-        ''' A bridge is initialised only for layouts that are not single-phase.
-        ''' </summary>
-        Protected Overridable Function _initialize_bridge() As Boolean
-            Return Not _single_ph()
-        End Function
 
     End Class
 End Namespace

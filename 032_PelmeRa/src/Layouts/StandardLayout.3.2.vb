@@ -19,8 +19,7 @@ Namespace Layouts
 ''' <summary>
 ''' Standard bus loader layout
 ''' </summary>
-<Serializable()> _
-Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
+Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
     Inherits BasicLayout(Of SourceType)
 
 #Region "Methods"
@@ -100,12 +99,6 @@ Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
         End If
     End Sub
 
-    Public Overrides Sub _check_reset(ByVal u As UInt32)
-        ' The set is created on first use. Adding an index already queued keeps a single entry.
-        If _for_reset Is Nothing Then _for_reset = New Wintellect.PowerCollections.OrderedSet(Of UInt32)
-        _for_reset.Add(u)
-    End Sub
-
     Public Overrides Sub InitializeDevices(ByVal u As UInt32, ByVal obj As CircuitOM)
         Dim sb As SwitchBoardOM = TryCast(obj, SwitchBoardOM)
         Dim cond As Boolean = sb IsNot Nothing AndAlso sb.RequiresDevicesInstallation
@@ -140,45 +133,9 @@ Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
         Return Not TypeOf obj Is GroupOM AndAlso (obj._hidden_for_normal_mode = Nothing OrElse obj._forced_display = True)
     End Function
 
-    Protected Sub _not_compacted_mode_pre_op_internal(ByVal obj As CircuitOM)
-        If _condition_for_make_visible(obj) Then
-            obj._make_visible()
-            Dim el As element = obj.TreeNode
-
-            ' Regrow is triggered only outside copying and only for balanced three-phase final
-            ' circuits that were just made visible.
-            If Me.Copying = Nothing AndAlso Not TypeOf obj Is GroupOM AndAlso el.TypeElement IsNot Nothing AndAlso el.TypeElement.ThreePhaseSetting = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Balanced Then Regrow()
-        Else
-            ' A circuit that stays hidden for normal mode still needs a regrow when not copying.
-            If obj._hidden_for_normal_mode And Me.Copying = Nothing Then Regrow()
-        End If
-    End Sub
-
     Protected Sub _not_compacted_mode_pre_op_alt_internal(ByVal obj As CircuitOM)
         If _condition_for_make_visible(obj) Then
             obj._make_visible()
-        End If
-    End Sub
-
-    Protected Overridable Sub _circuit_added_handler_pre_op_one(ByVal u As UInt32, ByVal obj As CircuitOM)
-        If CompactedMode = Nothing Then
-            ' Unlike the side-two handler, the non-compacted path here only makes the circuit
-            ' visible and never regrows.
-            _not_compacted_mode_pre_op_alt_internal(obj)
-            Return
-        Else
-            If Not TypeOf obj Is GroupOM AndAlso _circuit_not_shown(obj, True) Then obj._make_invisible()
-        End If
-    End Sub
-
-
-    Protected Overridable Sub _circuit_added_handler_pre_op_two(ByVal u As UInt32, ByVal obj As CircuitOM)
-        If CompactedMode Then
-            ' The Else If is nested in the single-line Else. A regrow happens only for groups or
-            ' shown circuits, and never while copying.
-            If Not TypeOf obj Is GroupOM AndAlso _circuit_not_shown(obj, True) Then obj._make_invisible() Else If Copying = Nothing Then Regrow() 'In the compacted layout we need to Regrow.
-        Else
-            _not_compacted_mode_pre_op_internal(obj)
         End If
     End Sub
 
@@ -217,143 +174,6 @@ Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
         Return _ref_lower_modules
     End Function
 
-    Protected Overrides Function _obtain_lower_modules() As Integer
-        Dim _managed_pairs As New List(Of Algo.Triplet)
-        ' Only side One is counted; the pairs list passed in is not read afterwards.
-        Return _obtain_lower_modules_internal(_obtain_managed_dbs(_managed_pairs, FeederSide.One, False))
-    End Function
-
-    Protected Overridable Sub _playout(ByVal atom As CircuitOM, ByVal _source As Object, ByVal groupbox As Box, ByVal pX As Double, ByVal pY As Double)
-        ' Left and Right feeders use the vertical algorithm, Top and Bottom the horizontal one.
-        ' Any other T1 type does nothing, here and in the dispatch methods below.
-        Dim t As Type = Me.T1.GetType
-        Select Case t
-            Case GetType(Algo.Left)
-                Algo._mgl(Of Algo.Left, Algo.Vertical)._Layout(atom, _source, groupbox, pX, pY)
-            Case GetType(Algo.Right)
-                Algo._mgl(Of Algo.Right, Algo.Vertical)._Layout(atom, _source, groupbox, pX, pY)
-            Case GetType(Algo.Bottom)
-                Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._Layout(atom, _source, groupbox, pX, pY)
-            Case GetType(Algo.Top)
-                Algo._mgl(Of Algo.Top, Algo.Horizontal)._Layout(atom, _source, groupbox, pX, pY)
-        End Select
-    End Sub
-
-    Protected Sub _phandle_adjustment(ByVal _circuits As IEnumerable(Of CircuitOM), ByVal _box As Box, ByVal pX As Double, ByVal pY As Double)
-        Dim t As Type = Me.T1.GetType
-        Select Case t
-            Case GetType(Algo.Left)
-                Algo._mgl(Of Algo.Left, Algo.Vertical)._Adjust(_circuits, _box, pX, pY)
-            Case GetType(Algo.Right)
-                Algo._mgl(Of Algo.Right, Algo.Vertical)._Adjust(_circuits, _box, pX, pY)
-            Case GetType(Algo.Bottom)
-                Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._Adjust(_circuits, _box, pX, pY)
-            Case GetType(Algo.Top)
-                Algo._mgl(Of Algo.Top, Algo.Horizontal)._Adjust(_circuits, _box, pX, pY)
-        End Select
-    End Sub
-
-    Protected Sub _palign_final_circuits(ByVal _final_circuits As IEnumerable(Of CircuitOM), ByVal _source As Object)
-        Dim t As Type = Me.T1.GetType
-        Select Case t
-            Case GetType(Algo.Left)
-                ' Every dispatch below passes FeederSide.One, whatever side the circuits came
-                ' from.
-                Algo._mgl(Of Algo.Left, Algo.Vertical)._AlignFinalCircuits(_final_circuits, _source, FeederSide.One)
-            Case GetType(Algo.Right)
-                Algo._mgl(Of Algo.Right, Algo.Vertical)._AlignFinalCircuits(_final_circuits, _source, FeederSide.One)
-            Case GetType(Algo.Bottom)
-                Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._AlignFinalCircuits(_final_circuits, _source, FeederSide.One)
-            Case GetType(Algo.Top)
-                Algo._mgl(Of Algo.Top, Algo.Horizontal)._AlignFinalCircuits(_final_circuits, _source, FeederSide.One)
-        End Select
-    End Sub
-
-
-    Protected Sub _pdraw_conductor(ByVal _atoms As IEnumerable(Of CircuitOM), ByVal _source As Object, ByVal _atom As CircuitOM)
-        Dim t As Type = Me.T1.GetType
-        Select Case t
-            Case GetType(Algo.Left)
-                Algo._mgl(Of Algo.Left, Algo.Vertical)._DrawConductor(_atoms, _source, _atom, FeederSide.One)
-            Case GetType(Algo.Right)
-                Algo._mgl(Of Algo.Right, Algo.Vertical)._DrawConductor(_atoms, _source, _atom, FeederSide.One)
-            Case GetType(Algo.Bottom)
-                Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._DrawConductor(_atoms, _source, _atom, FeederSide.One)
-            Case GetType(Algo.Top)
-                Algo._mgl(Of Algo.Top, Algo.Horizontal)._DrawConductor(_atoms, _source, _atom, FeederSide.One)
-        End Select
-    End Sub
-
-    Protected Sub _pdraw_conductor_groups(ByVal _atoms As IEnumerable(Of CircuitOM), ByVal _source As LayoutOM, ByVal _internal_source As LayoutOM, ByVal pX As Double, ByVal pY As Double, ByVal _atom As CircuitOM)
-        Dim t As Type = Me.T1.GetType
-        Select Case t
-            Case GetType(Algo.Left)
-                Algo._mgl(Of Algo.Left, Algo.Vertical)._DrawConductorGroups(_atoms, _source, _internal_source, pX, pY, _atom, FeederSide.One)
-            Case GetType(Algo.Right)
-                Algo._mgl(Of Algo.Right, Algo.Vertical)._DrawConductorGroups(_atoms, _source, _internal_source, pX, pY, _atom, FeederSide.One)
-            Case GetType(Algo.Bottom)
-                Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._DrawConductorGroups(_atoms, _source, _internal_source, pX, pY, _atom, FeederSide.One)
-            Case GetType(Algo.Top)
-                Algo._mgl(Of Algo.Top, Algo.Horizontal)._DrawConductorGroups(_atoms, _source, _internal_source, pX, pY, _atom, FeederSide.One)
-        End Select
-    End Sub
-
-    Protected Sub _pdraw_conductors_groups_auto_mode(ByVal _source As PelmeRa.Primitives.LayoutOM, ByVal _managed_dbs As IEnumerable(Of CircuitOM), ByVal _pairs As List(Of Algo.Triplet), ByVal _pX As Double, ByVal _pY As Double, ByVal _switchboards_pX As Double, ByVal _switchboards_pY As Double)
-        Dim t As Type = Me.T1.GetType
-        Select Case t
-            Case GetType(Algo.Left)
-                Algo._mgl(Of Algo.Left, Algo.Vertical)._draw_conductors_groups_new(_source, _managed_dbs, _pairs, _pX, _pY, _switchboards_pX, _switchboards_pY, FeederSide.One)
-            Case GetType(Algo.Right)
-                Algo._mgl(Of Algo.Right, Algo.Vertical)._draw_conductors_groups_new(_source, _managed_dbs, _pairs, _pX, _pY, _switchboards_pX, _switchboards_pY, FeederSide.One)
-            Case GetType(Algo.Bottom)
-                Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._draw_conductors_groups_new(_source, _managed_dbs, _pairs, _pX, _pY, _switchboards_pX, _switchboards_pY, FeederSide.One)
-            Case GetType(Algo.Top)
-                Algo._mgl(Of Algo.Top, Algo.Horizontal)._draw_conductors_groups_new(_source, _managed_dbs, _pairs, _pX, _pY, _switchboards_pX, _switchboards_pY, FeederSide.One)
-        End Select
-    End Sub
-
-    Protected Sub _playout_distribution_circuits_auto_mode(ByVal _atoms As IEnumerable(Of CircuitOM), ByVal _source As PelmeRa.Primitives.LayoutOM, ByVal groupbox As Box, ByVal pX As Double, ByVal pY As Double)
-        Dim t As Type = Me.T1.GetType
-        Select Case t
-            Case GetType(Algo.Left)
-                Algo._mgl(Of Algo.Left, Algo.Vertical)._LayoutDistributionCircuits(_atoms, _source, groupbox, pX, pY, FeederSide.One)
-            Case GetType(Algo.Right)
-                Algo._mgl(Of Algo.Right, Algo.Vertical)._LayoutDistributionCircuits(_atoms, _source, groupbox, pX, pY, FeederSide.One)
-            Case GetType(Algo.Bottom)
-                Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._LayoutDistributionCircuits(_atoms, _source, groupbox, pX, pY, FeederSide.One)
-            Case GetType(Algo.Top)
-                Algo._mgl(Of Algo.Top, Algo.Horizontal)._LayoutDistributionCircuits(_atoms, _source, groupbox, pX, pY, FeederSide.One)
-        End Select
-    End Sub
-
-    Protected Sub _playout_final_circuits(ByVal _atoms As BasicContainer(Of CircuitOM), ByVal _source As Object, ByVal pX As Double, ByVal pY As Double)
-        Dim t As Type = Me.T1.GetType
-        Select Case t
-            Case GetType(Algo.Left)
-                Algo._mgl(Of Algo.Left, Algo.Vertical)._LayoutFinalCircuits(_atoms, _source, pX, pY, Nothing, FeederSide.One)
-            Case GetType(Algo.Right)
-                Algo._mgl(Of Algo.Right, Algo.Vertical)._LayoutFinalCircuits(_atoms, _source, pX, pY, Nothing, FeederSide.One)
-            Case GetType(Algo.Bottom)
-                Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._LayoutFinalCircuits(_atoms, _source, pX, pY, Nothing, FeederSide.One)
-            Case GetType(Algo.Top)
-                Algo._mgl(Of Algo.Top, Algo.Horizontal)._LayoutFinalCircuits(_atoms, _source, pX, pY, Nothing, FeederSide.One)
-        End Select
-    End Sub
-
-    Protected Sub _playout_final_circuit(ByVal _atoms As BasicContainer(Of CircuitOM), ByVal _atom As CircuitOM, ByVal index As UInt32, ByVal _source As Object, ByVal pX As Double, ByVal pY As Double)
-        Dim t As Type = Me.T1.GetType
-        Select Case t
-            Case GetType(Algo.Left)
-                Algo._mgl(Of Algo.Left, Algo.Vertical)._LayoutFinalCircuit(_atoms, _atom, index, _source, pX, pY, Nothing, FeederSide.One)
-            Case GetType(Algo.Right)
-                Algo._mgl(Of Algo.Right, Algo.Vertical)._LayoutFinalCircuit(_atoms, _atom, index, _source, pX, pY, Nothing, FeederSide.One)
-            Case GetType(Algo.Bottom)
-                Algo._mgl(Of Algo.Bottom, Algo.Horizontal)._LayoutFinalCircuit(_atoms, _atom, index, _source, pX, pY, Nothing, FeederSide.One)
-            Case GetType(Algo.Top)
-                Algo._mgl(Of Algo.Top, Algo.Horizontal)._LayoutFinalCircuit(_atoms, _atom, index, _source, pX, pY, Nothing, FeederSide.One)
-        End Select
-    End Sub
-
 #End Region
 
 #Region "Properties"
@@ -377,23 +197,6 @@ Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
 
 #End Region
 
-    Public Overrides Sub _connect_handlers()
-        MyBase._connect_handlers()
-        ' The handler removed in _disconnect_handlers must be this same method, or a reconnect
-        ' would leave a second subscription on Repositioned.
-        AddHandler _source.Repositioned, AddressOf _ways_repositioned_handler
-
-    End Sub
-
-
-    Public Overrides Sub _disconnect_handlers()
-        MyBase._disconnect_handlers()
-        RemoveHandler _source.Repositioned, AddressOf _ways_repositioned_handler
-    End Sub
-
-    Public Overrides Sub Dispose()
-        MyBase.Dispose()
-    End Sub
 
 End Class
 

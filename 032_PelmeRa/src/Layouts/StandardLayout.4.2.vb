@@ -10,8 +10,8 @@ Namespace Layouts
     ''' Lays out the circuits of a board in numbered slots. A phase or kind change moves, clears or
     ''' reshows the devices in the slots a circuit covers, then regrows the layout.
     ''' </summary>
-    <Serializable()>
-    Public MustInherit Class StandardLayout(Of SourceType As {Primitives.FeederOM, Class, New})
+    
+    Partial Public MustInherit Class StandardLayout(Of SourceType As {Primitives.FeederOM, Class, New})
         Inherits Layouts.BasicLayout(Of SourceType)
 
 #Region "Phase Handling"
@@ -206,15 +206,6 @@ Namespace Layouts
 
 #Region "Dimensions Handling"
 
-        ''' <summary>
-        ''' Handles the dimensions at the moment it is required by a parental object
-        ''' </summary>
-        ''' <param name="_from_container"></param>
-        ''' <remarks></remarks>
-        Protected Overrides Sub CaptureDimensions(_from_container As BasicContainer(Of CircuitOM))
-            ' The slot count follows the length of the container.
-            Me.Resize(_from_container.Length)
-        End Sub
 
 #End Region
 
@@ -241,92 +232,9 @@ Namespace Layouts
             Me._recreate_conductor_padding()
         End Sub
 
-        Public Overrides Sub ReorientateFigures(ByVal M As MiviTro.Geometry.Matrix, reappply_receiver As Boolean)
-            Dim figs As New List(Of vdFigure)
-            Dim lst As New List(Of vdFigure)
-            Me._untethered_entities(lst)
-            Me._reorientation(M, figs)
-            Dim shapes As New List(Of vdFigure)
-            For Each k As vdFigure In figs
-                With k
-                    ' The shapes list stops a figure listed twice in figs from being transformed
-                    ' twice. Untethered entities and figures on other layers are never
-                    ' transformed.
-                    If .Layer Is Me.Layer(False) AndAlso Not lst.Contains(k) AndAlso Not shapes.Contains(k) Then
-                        shapes.Add(k)
-                        .Transformby(M)
-                        'special case of transformers first and just it labels
-                        '20121217 when switching a transformer cb into a rmu feede
-                        'configuration the lower level feeder of the cb
-                        'must be reconfigured with the change of rotation of the 
-                        'associated bus
-                        If reappply_receiver AndAlso (TypeOf (k) Is CustomFeeder) _
-                        AndAlso (CType(k, CustomFeeder).ref IsNot Nothing) Then
-                            Dim cr As CircuitOM = CType(k, CustomFeeder).ref._group
-                            'switching all lower level feeders
-                            cr._recreate_db_labels()
-                        End If
-                    End If
-                End With
-            Next
-            '20130821 look for the supplies connected with lower level feeders
-            'and collect all their subfigures
-            '----    START SECTION   ------
-            Dim _orientation As New List(Of BaseShape)
-            ' Internal is taken here only when the first pass has not already transformed it.
-            If Not shapes.Contains(Me.Internal) Then
-                _orientation.Add(Me.Internal)
-                If TypeOf Me.Internal Is LeveledFeeder Then
-                    'get the low 
-                    For Each lw As LowerLeveledFeeder In Me.Internal.ref.Group.LowerLevels
-                        _orientation.Add(lw)
-                    Next
-                End If
-            End If
-            'if the switchboard case like
-            If TypeOf Me Is SwitchBoardOM Then
-                Dim sbd As SwitchBoardOM = CType(Me, SwitchBoardOM)
-                For Each c In sbd.Supplies
-                    If TypeOf c Is SingleSourceOM Then
-                        'we must tet the supplies figures if any
-                        If Not shapes.Contains(c.Internal) Then
-                            _orientation.Add(c.Internal)
-                        End If
-                    End If
-                Next
-            End If
-            '----    END SECTION   --------
-            For Each k As BaseShape In _orientation
-                With k
-                    ' Anything in figs was dealt with in the first pass, whether it was
-                    ' transformed or skipped.
-                    If .Layer Is Me.Layer(False) AndAlso Not lst.Contains(k) AndAlso Not figs.Contains(k) Then
-                        .Transformby(M)
-                    End If
-                End With
-            Next
-            ' This runs once, after every figure has been transformed.
-            Me._post_reorientation(M)
-        End Sub
-
 
 #Region "Protected Methods"
 
-        Protected Sub _DependentReceiverAlternative(_r As Algo.Relative)
-            ' Matching is on the exact runtime type, so a type derived from one of these matches
-            ' no case and nothing is laid out. Top and Bottom fall back to the right side, while
-            ' Right and Left fall back to the top.
-            Select Case _r.GetType
-                Case GetType(Algo.Top)
-                    MyBase.LayoutDependentReceiver(Algo._right)
-                Case GetType(Algo.Right)
-                    MyBase.LayoutDependentReceiver(Algo._top)
-                Case GetType(Algo.Bottom)
-                    MyBase.LayoutDependentReceiver(Algo._right)
-                Case GetType(Algo.Left)
-                    MyBase.LayoutDependentReceiver(Algo._top)
-            End Select
-        End Sub
 
 #End Region
 

@@ -1,23 +1,9 @@
 Imports PelmeRa.VDFTypes
 Imports PelmeRa.Primitives
 Namespace Layouts
-    <System.Serializable()>
-    Public MustInherit class StandardLayout(Of SourceType As {Class,Primitives.FeederOM,new})
+    
+    Partial Public MustInherit class StandardLayout(Of SourceType As {Class,Primitives.FeederOM,new})
         inherits BasicLayout(Of SourceType)
-
-        ''' <summary>
-        ''' Used for empty ways. Connections are reset without raising events, then external devices
-        ''' are reconnected to the way's internal connection and repositioned, in that order.
-        ''' </summary>
-        Public Sub _reset_all_connections_without_phase(ByVal index As UInt32, Optional ByVal side As FeederSide = FeederSide.One)
-            Me.Internal._reset_connections_suppress_event(index,side)
-            Me.Internal._external_device_connection(index, Me.Internal.ConnectionInternal(index, side),side)
-            Me.Internal._reposition_external_devices(index,side)
-        End Sub
-
-        Protected Overridable Overloads sub _reset_connections_from_index(ByVal index As uint,ByVal _circuit As CircuitOM)
-            _reset_connections_from_phase(_internal_index(index), _circuit.Phase, _side(index))
-        End Sub
 
         Public Overrides Sub _reset_connections_from_index(ByVal index As UInt32)
             Dim _current_circuit As CircuitOM = _circuit_extended(index, False)
@@ -37,14 +23,14 @@ Namespace Layouts
             Me._reset_connections_from_phase(index,_current_circuit.Phase, _current_side)
         End Sub
 
-        Protected Sub _reset_connections_from_occupied_index(ByVal index As uint, Optional ByVal _offset as uint = 0, Optional ByVal side as FeederSide = FeederSide.One)
+        Protected Sub _reset_connections_from_occupied_index(ByVal index As UInteger, Optional ByVal _offset as UInteger = 0, Optional ByVal side as FeederSide = FeederSide.One)
             ' The way must hold a circuit, because its Phase is read without a Nothing check.
             Dim _circuit as CircuitOM = Atoms.ElementAt(CInt(index + _offset))
             _reset_connections_from_phase (index,_circuit.Phase, side)
         End Sub
 
-        Protected Sub _reset_connections_from_element_index(ByVal index As uint, Optional ByVal _offset as uint = 0, Optional ByVal side as FeederSide = FeederSide.One)
-            Dim _original_index As uint = index
+        Protected Sub _reset_connections_from_element_index(ByVal index As UInteger, Optional ByVal _offset as UInteger = 0, Optional ByVal side as FeederSide = FeederSide.One)
+            Dim _original_index As UInteger = index
             Dim _circuit As CircuitOm =  Groups.Functions._find_element_from_way(index, _offset, Atoms)
             If (_circuit Is Nothing) Then
                 index = _original_index
@@ -63,13 +49,9 @@ Namespace Layouts
             End If
         End Sub
 
-        Protected Sub _reset_connections_external_devices (ByVal index As UInt32, Optional ByVal side As FeederSide = FeederSide.One)
-            Me.Internal._reset_connections_external_devices(index,side)
-        End Sub
-
         Public Overrides Sub _reset_ways()
             Me._check_undo
-            Dim _size as uint = Atoms.Length
+            Dim _size as UInteger = Atoms.Length
             Dim current_circuit As CircuitOM
             ' Records treated ways, so that the two following ways of a multi-phase circuit are
             ' not reset again on their own.
@@ -102,7 +84,7 @@ Namespace Layouts
         ''' </summary>
         Public Overrides Sub _reset_ways_alt()
             Me._check_undo
-            Dim _size as uint = Atoms.Length
+            Dim _size as UInteger = Atoms.Length
             Dim current_circuit As CircuitOM
             For i As Int32 = 0 To _size - 1
                 current_circuit = Me._circuit_extended(i, False)
@@ -114,26 +96,6 @@ Namespace Layouts
 
         Public Overrides Sub PageInternal(ByVal index As UInt32)
             MyBase.CollapseContainer(index)
-        End Sub
-
-        Public Overrides Sub _PageCircuitInternal(ByVal _circuit As CircuitOM)
-            Dim _iindex As Int32 = _index_of_incl(_circuit)
-            Dim _index As UInt32 = _internal_index(_iindex)
-            Dim _current_side As FeederSide = _side(_iindex)
-            ' index + offset gives back the flat index, which _circuit_extended expects.
-            Dim _offset As Int64 =  _iindex - _index
-            Me._PageInternal(_index,_circuit,_offset, _current_side)
-        End Sub
-
-        Public Overrides Sub _RestoreCircuitInternal(ByVal _circuit As CircuitOM)
-            Dim _iindex As Int32 = _index_of_incl(_circuit)
-            ' A negative index means the circuit is not in this layout, so nothing is restored.
-            If (_iindex < 0) Then Exit Sub
-            Dim _index As UInt32 = _internal_index(_iindex)
-            Dim _current_side As FeederSide = _side(_iindex)
-            Dim _offset As Int64 =  _iindex - _index
-            Me._RestoreInternal(_index,_offset, _current_side)
-            Me.HandleAdjustment(_current_side)
         End Sub
 
         Public Overridable Sub _PageInternal(ByVal index As UInt32, ByVal circuit As CircuitOM, Optional ByVal offset As UInt32 = 0, Optional ByVal side As FeederSide = FeederSide.one )
@@ -198,7 +160,7 @@ Namespace Layouts
             Me.Update
         End Sub
 
-        Public Sub RestoreInternal(ByVal index As uint)
+        Public Sub RestoreInternal(ByVal index As UInteger)
             Dim _paired_atoms as Groups.WaysContainerPair(Of CircuitOm) = TryCast(Me.Atoms, Groups.WaysContainerPair(Of CircuitOM))
             Dim _pair As Groups.ContainerPair(Of CircuitOM) = TryCast(Me.Atoms, Groups.ContainerPair(Of CircuitOM))
             Dim _half_length As UInt32
@@ -251,7 +213,7 @@ Namespace Layouts
             End Select
         End sub
 
-        Public Overridable Sub _ExpandInternal(ByVal index As UInt32, ByVal ph As ElectricalOMCommon.Elements.Phase, Optional ByVal _offset as uint = 0 ,Optional ByVal side As FeederSide = FeederSide.one)
+        Public Overridable Sub _ExpandInternal(ByVal index As UInt32, ByVal ph As ElectricalOMCommon.Elements.Phase, Optional ByVal _offset as UInteger = 0 ,Optional ByVal side As FeederSide = FeederSide.one)
             Me.Source.Expand(Index,side)
             Select case ph
                 ' Uses the same phase rule as _Collapse.
@@ -271,13 +233,13 @@ Namespace Layouts
         ''' Here offset comes before side. InstallExternalDevice and InstallCPD take side first, so
         ''' positional arguments are not interchangeable.
         ''' </summary>
-        Public Overridable Sub InstallDevice(ByVal device As VDFTypes.Device, ByVal index As UInt32, Optional ByVal _offset as uint = 0, Optional ByVal side As FeederSide = FeederSide.one)
+        Public Overridable Sub InstallDevice(ByVal device As VDFTypes.Device, ByVal index As UInt32, Optional ByVal _offset as UInteger = 0, Optional ByVal side As FeederSide = FeederSide.one)
             Me.Source.InstallDevice(device,index,side)
             Me._reset_connections_from_element_index (Index, _offset , Side)
             Me.HandleAdjustment(Side)
         End Sub
 
-        Public Overridable Sub InstallExternalDevice(ByVal device As VDFTypes.Device, ByVal index As UInt32, Optional ByVal side As FeederSide = FeederSide.one, Optional ByVal offset As uint = 0)
+        Public Overridable Sub InstallExternalDevice(ByVal device As VDFTypes.Device, ByVal index As UInt32, Optional ByVal side As FeederSide = FeederSide.one, Optional ByVal offset As UInteger = 0)
             ' Only external connections are reset. Phase connections are left as they are.
             Me.Source.InstallExternalDevice(device,index,side)
             Me._reset_external_connection(Me.Internal,index,offset,Side)

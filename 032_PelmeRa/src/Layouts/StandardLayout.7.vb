@@ -1,15 +1,7 @@
 Namespace Layouts
-<Serializable>
-Public MustInherit Class StandardLayout(Of SourceType As {Class, Primitives.FeederOM, New})
+
+Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, Primitives.FeederOM, New})
     Inherits BasicLayout(Of SourceType)
-    Public Overridable Sub InstallExternalDeviceAt(device As VDFTypes.Device, index As UInteger, lindex As UInteger,
-                                                   Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One, Optional offset As UInteger = 0)
-        ' The source changes first, then the external connection at index is rebuilt from the
-        ' changed source, and HandleAdjustment runs last so spacing reflects both steps.
-        Source.InstallExternalDeviceAt(device, index, lindex, side)
-        _reset_external_connection(Internal, index, offset, side)
-        HandleAdjustment(side)
-    End Sub
     Public Overridable Sub RemoveDeviceAt(index As UInteger, lindex As UInteger, Optional _offset As UInteger = 0, Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
         Source.RemoveDeviceAt(index, lindex, side)
         ' A device inside the feeder itself changes the element chain, so connections are reset
@@ -17,72 +9,10 @@ Public MustInherit Class StandardLayout(Of SourceType As {Class, Primitives.Feed
         _reset_connections_from_element_index(index, _offset, side)
         HandleAdjustment(side)
     End Sub
-    Public Overridable Sub RemoveExternalDeviceAt(index As UInteger, lindex As UInteger, Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One, Optional offset As UInteger = 0)
-        Source.RemoveExternalDeviceAt(index, lindex, side)
-        _reset_external_connection(Internal, index, offset, side)
-        HandleAdjustment(side)
-    End Sub
-    Public Overridable Sub ChangeDeviceLabelOrientationAt(index As UInteger, lindex As UInteger)
-        ' _check_undo runs before the source is touched so the change can be undone.
-        _check_undo()
-        ' index is a layout index. The source takes the internal index together with the side it
-        ' belongs to.
-        Dim _index = _internal_index(index)
-        Dim side = _side(index)
-        Source.ChangeDeviceLabelOrientationAt(_index, lindex, side)
-    End Sub
-    Public Overridable Sub ChangeExternalDeviceLabelOrientationAt(index As UInteger, lindex As UInteger)
-        _check_undo()
-        Dim _index = _internal_index(index)
-        Dim side = _side(index)
-        Source.ChangeExternalDeviceLabelOrientationAt(_index, lindex, side)
-    End Sub
-    Public Overrides Sub MoveDeviceLabelAt(index As UInteger, lindex As UInteger, _cursor_pos As MiviTro.Geometry.gPoint)
-        _check_undo()
-        Dim _index = _internal_index(index)
-        Dim side = _side(index)
-        Source.MoveDeviceLabelAt(_index, lindex, _cursor_pos, side)
-    End Sub
-    Public Overrides Sub MoveExternalDeviceLabelAt(index As UInteger, lindex As UInteger, _cursor_pos As MiviTro.Geometry.gPoint)
-        _check_undo()
-        Dim _index = _internal_index(index)
-        Dim side = _side(index)
-        Source.MoveExternalDeviceLabelAt(_index, lindex, _cursor_pos, side)
-    End Sub
-    Public Overridable Sub RemoveCPD(index As UInteger, ByRef lindex As Object, Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One, Optional offset As UInteger = 0, Optional ByRef _label_properties As VDFTypes.LabelProperties = Nothing)
-        Source.RemoveCPD(index, lindex, side, _label_properties)
-        _reset_external_connection(Internal, index, offset, side)
-        HandleAdjustment(side)
-    End Sub
-    Public Overridable Sub RemoveRCD(index As UInteger, ByRef lindex As Object, Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One, Optional offset As UInteger = 0, Optional ByRef _label_properties As VDFTypes.LabelProperties = Nothing)
-        Source.RemoveRCD(index, lindex, side, _label_properties)
-        _reset_external_connection(Internal, index, offset, side)
-        HandleAdjustment(side)
-    End Sub
     Public Overridable Sub RemoveGEMCReader(index As Integer, ByRef lindex As Object, Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One, Optional offset As Integer = 0, Optional ByRef _label_properties As VDFTypes.LabelProperties = Nothing)
         Source.RemoveGEMCreader(index, lindex, side, _label_properties)
         _reset_external_connection(Internal, index, offset, side)
         HandleAdjustment(side)
-    End Sub
-    Public Overrides Sub RemoveAllDevices(index As UInteger, ph As ElectricalOMCommon.Elements.Phase, Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-        Internal._remove_all_devices(index, side)
-        ' For these phases one feeder occupies three consecutive element indexes, so all three are
-        ' cleared. For example, index 4 with TP clears 4, 5 and 6. Any other phase clears only
-        ' index.
-        Select Case ph
-            Case ElectricalOMCommon.Elements.Phase.TP
-                Internal._remove_all_devices(index + 1, side)
-                Internal._remove_all_devices(index + 2, side)
-            Case ElectricalOMCommon.Elements.Phase.BALPS
-                Internal._remove_all_devices(index + 1, side)
-                Internal._remove_all_devices(index + 2, side)
-            Case ElectricalOMCommon.Elements.Phase.BAL_DALWAYS
-                Internal._remove_all_devices(index + 1, side)
-                Internal._remove_all_devices(index + 2, side)
-            Case ElectricalOMCommon.Elements.Phase.BALPST
-                Internal._remove_all_devices(index + 1, side)
-                Internal._remove_all_devices(index + 2, side)
-        End Select
     End Sub
     'Inside VDF a cpd is not part of the layout but an aoutside external device
     Protected Function _cpd_device_from_node(node As ElectricalOMCommon.element) As VDFTypes.Device

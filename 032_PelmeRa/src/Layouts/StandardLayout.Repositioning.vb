@@ -4,100 +4,9 @@ Imports PelmeRa.VDFTypes
 Imports MiviTro.Geometry
 
 Namespace Layouts
-<Serializable>
+
 Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
     Inherits BasicLayout(Of SourceType)
-
-    ''' <summary>
-    ''' Returns way offsets relative to the circuit's first way. A single phase always takes offset
-    ''' 0, and a phase pair or triple keeps its conductor positions. On a transformer/inverter
-    ''' distribution board every circuit maps to {0}. Any other phase value gives Nothing.
-    ''' </summary>
-    Public Overridable Function _phase_indexes(_phase As ElectricalOMCommon.Elements.Phase) As UInteger()
-        If Me.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Pl AndAlso DirectCast(Me.TreeNode, ElectricalOMCommon.DistributionBoard)._TransformerInverter Then Return New UInteger() {0}
-        Select Case _phase
-            Case ElectricalOMCommon.Elements.Phase.L1 : Return New UInteger() {0}
-            Case ElectricalOMCommon.Elements.Phase.L2 : Return New UInteger() {0}
-            Case ElectricalOMCommon.Elements.Phase.L3 : Return New UInteger() {0}
-            Case ElectricalOMCommon.Elements.Phase.L12 : Return New UInteger() {0, 1}
-            Case ElectricalOMCommon.Elements.Phase.L23 : Return New UInteger() {1, 2}
-            Case ElectricalOMCommon.Elements.Phase.L13 : Return New UInteger() {0, 2}
-            Case ElectricalOMCommon.Elements.Phase.L123 : Return New UInteger() {0, 1, 2}
-            Case Else : Return Nothing
-        End Select
-    End Function
-
-    ''' <summary>
-    ''' This moves the existing extensions and external devices to the current conductor positions
-    ''' instead of rebuilding them, and installs no bridge.
-    ''' </summary>
-    Protected Overridable Sub _ways_repositioned_bypass(_r As Algo.Relative, who As VDFTypes.LinearArrangement, feeder As DeviceManager, _index As UInteger, Optional _index_offset As UInteger = 0, Optional side As FeederSide = FeederSide.One)
-        Dim _x_orientation As Double = _r.ProjectX(1)
-        Dim _y_orientation As Double = _r.ProjectY(1)
-        Dim rc As UInteger = feeder._number_of_ways(FeederSide.One)
-        Dim ri As UInteger = _index
-
-        ' The way table is rebuilt at the side-One way count, which discards earlier entries.
-        ReDim who._ways(rc - 1)
-        Dim _circuit = _find_element_from_way(_index, _index_offset, Atoms)
-        If _circuit Is Nothing Then
-            _index = ri
-            _circuit = _find_element_from_way(_index, _index_offset, AllSwitchboards)
-        End If
-        If _circuit IsNot Nothing Then
-            Dim _suitable_phases As Object = _phase_indexes(_circuit.Phase)
-            Dim rw As UInteger = _suitable_phases(_suitable_phases.Length - 1) + 1
-            ReDim who._ways(_index)(rw - 1)
-            For Each ph In _suitable_phases
-                ' Each phase slot takes the connection point at way plus offset. For example, L23
-                ' on way 4 uses connections 5 and 6.
-                who._ways(_index)(ph) = who._connections(_index + ph)
-            Next
-            Dim pmm As Func(Of gPoint, gPoint, Integer)
-            If _x_orientation + _y_orientation < 0 Then
-                pmm = Function(p1 As gPoint, p2 As gPoint) If(Math.Abs(_x_orientation) * (p1.x - p2.x) + Math.Abs(_y_orientation) * (p1.y - p2.y) < 0, 1, 0)
-            Else
-                pmm = Function(p1 As gPoint, p2 As gPoint) If(Math.Abs(_x_orientation) * (p1.x - p2.x) + Math.Abs(_y_orientation) * (p1.y - p2.y) > 0, 1, 0)
-            End If
-            Dim CPMM As gPoint = who._ways(_index)(_suitable_phases(0))
-            For Each ph In _suitable_phases
-                If pmm(who._ways(_index)(ph), CPMM) = 1 Then
-                    CPMM = who._ways(_index)(ph)
-                End If
-            Next
-            For Each ph In _suitable_phases
-                Dim Cr = who._ways(_index)(ph)
-                Dim ext As Double = Math.Abs(_x_orientation * (Cr.x - CPMM.x)) + Math.Abs(_y_orientation * (Cr.y - CPMM.y))
-                ext += 0.15
-                feeder._extension_connection(_index + ph, New gPoint(Cr), side)
-                feeder._reposition_conductor_extensions(_index + ph, side)
-            Next
-            Dim _cardinal_point_X As Double = 0
-            Dim _non_roated_X As New List(Of gPoint)
-            For Each ph In _suitable_phases
-                _non_roated_X.Add(who._ways(_index)(ph))
-            Next
-            Dim _cardinal_point As gPoint = Nothing
-            Dim _midp As gPoint = Nothing
-            _midpoint(_cardinal_point, _midp, _non_roated_X.ToArray)
-
-            If _x_orientation = 0 Then
-                feeder._external_device_connection(_index, _
-                                               New gPoint(_midp.x, CPMM.y + _r.ProjectY(0.15D)), side)
-                _cardinal_point_X = Math.Abs(_cardinal_point.x)
-            Else
-                feeder._external_device_connection(_index, _
-                                               New gPoint(CPMM.x + _r.ProjectX(0.15D), _midp.y, 0), side)
-                _cardinal_point_X = Math.Abs(_cardinal_point.y)
-            End If
-            _cardinal_point_X = Math.Max(_cardinal_point_X, 0.000001)
-
-            feeder._reposition_external_devices(_index, side)
-        End If
-    End Sub
-    Protected Overridable Function _circuits_container_index_and_offset(_feeder As DeviceManager, _index As Integer, ByRef _offset As Integer) As Integer
-        Return _index
-    End Function
     Protected Overridable Sub _ways_repositioned(_r As Algo.Relative, who As VDFTypes.LinearArrangement, feeder As DeviceManager, _index As UInteger, Optional _index_offset As UInteger = 0, Optional side As FeederSide = FeederSide.One)
         If _bypass_repositioning Then
             _ways_repositioned_bypass(_r, who, feeder, _index, _index_offset, side)
@@ -133,7 +42,7 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederO
             Dim _suitable_phases As Object = _phase_indexes(_circuit.Phase)
             ' This repeats the transformer/inverter rule here so that a derived _phase_indexes
             ' cannot override it. Such boards always use offset 0 only.
-            If Me.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Pl AndAlso DirectCast(Me.TreeNode, ElectricalOMCommon.DistributionBoard)._TransformerInverter Then _suitable_phases = New Integer() {0}
+            If Me.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Pl AndAlso DirectCast(Me.TreeNode, ElectricalOMCommon.db)._TransformerInverter Then _suitable_phases = New Integer() {0}
             ' The feeder is expanded before its ways are used, and collapsed at the end only if
             ' this call expanded it.
             Dim stream = feeder._expand_if_necessary(_index, side)

@@ -7,99 +7,21 @@ Namespace Layouts
     ''' <summary>
     '''   1. includes the ability to handle multiple containers, in which case each container would represent a single phase.
     ''' </summary>
-    <Serializable()> Public MustInherit Class StandardLayoutN(Of SourceType As {Class, FeederOM, New}, ContainerType As {Groups.Container(Of CircuitOM), New}) : Inherits BasicLayout(Of SourceType)
+    Partial Public MustInherit Class StandardLayoutN(Of SourceType As {Class, FeederOM, New}, ContainerType As {Groups.Container(Of CircuitOM), New}) : Inherits BasicLayout(Of SourceType)
 
 
 #Region "Serialization And Cloning"
 
-        Public Overrides Sub GetObjectData(info As SerializationInfo, context As StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-
-        Public Sub New(info As System.Runtime.Serialization.SerializationInfo, context As StreamingContext)
-            MyBase.New(info, context)
-        End Sub
-
-        Public Sub New(ByVal Doc As Object)
-            MyBase.New(Doc)
-        End Sub
         Public Sub New()
             MyBase.New()
-        End Sub
-
-        Public Sub New(ByVal cp As StandardLayoutN(Of SourceType, ContainerType))
-            MyBase.New(cp)
         End Sub
 
         Public Sub New(ByVal cp As StandardLayoutN(Of SourceType, ContainerType), ByVal _initialization_method As Elements.InitializationMethod)
             MyBase.New(cp, _initialization_method)
         End Sub
 
-        Public Sub New(ByVal source_kind As String)
-            MyBase.New(source_kind)
-
-        End Sub
-
-        ''' <summary>
-        ''' Handlers are attached again once the object is deserialized. AddHandler does not check
-        ''' for duplicates, so running this on an instance whose handlers are already attached would
-        ''' fire each handler twice.
-        ''' </summary>
-        <OnDeserialized()>
-        Public Sub _on_deserialized_callback(ByVal context As StreamingContext)
-            _connect_handlers()
-        End Sub
-
-        Private Function _resized_lambda() As Groups.BasicContainer(Of CircuitOM).ResizedEventHandler
-            Return AddressOf Me.Resize
-        End Function
-
-        ''' <summary>
-        ''' Every handler added here must be removed in _disconnect_handlers with the same target
-        ''' and method.
-        ''' </summary>
-        Public Overrides Sub _connect_handlers()
-            MyBase._connect_handlers()
-            AddHandler Me.Atoms.Resized, _resized_lambda()
-            AddHandler Atoms.Added, AddressOf Me.ResetConnectionsHandler
-            AddHandler Atoms.Removed, AddressOf Me.ResetConnectionsHandler
-
-            'This will handle cases wehere feeder cords are enabled
-            '********************************************************
-            AddHandler Me._source.Repositioned, AddressOf Me._ways_repositioned_handler
-
-        End Sub
-
-        Public Overrides Sub _disconnect_handlers()
-            MyBase._disconnect_handlers()
-            ' A new delegate is built here, but delegates to the same method on the same instance
-            ' compare equal, so this still removes the handler added in _connect_handlers.
-            RemoveHandler Me.Atoms.Resized, _resized_lambda()
-            RemoveHandler Atoms.Added, AddressOf Me.ResetConnectionsHandler
-            RemoveHandler Atoms.Removed, AddressOf Me.ResetConnectionsHandler
-
-            RemoveHandler Me._source.Repositioned, AddressOf Me._ways_repositioned_handler
-        End Sub
-
 #End Region
 
-        ''' <summary>
-        ''' Defaults to 0. Terminal and Reterminal always use this index whatever arguments they
-        ''' receive.
-        ''' </summary>
-        Private _index_receiver As UInteger = 0 'Suppose only a single circuit is aligned to the receiver
-
-        ''' <summary>
-        ''' Carries the index of the top most ELEMENT attached to the feeder receiver
-        ''' </summary>
-        Protected Property Receiver As UInteger
-            Get
-                Return _index_receiver
-            End Get
-            Set(ByVal value As UInteger)
-                _index_receiver = value
-            End Set
-        End Property
 
         ''' <summary>
         ''' A circuit occupies one, two or three consecutive element indexes depending on its phase.
@@ -163,10 +85,6 @@ Namespace Layouts
 
         End Sub
 
-        Protected Sub _reset_connections_external_devices(ByVal index As UInteger, ByVal _number_container As UInteger)
-            Internal._reset_connections_external_devices(_number_container, index)
-        End Sub
-
 
         Protected Overridable Function _Terminal(ByVal container_index As UInteger) As MiviTro.Geometry.gPoint
             Return Internal._terminal(container_index)
@@ -174,14 +92,6 @@ Namespace Layouts
 
         Protected Overridable Function _Reterminal(ByVal container_index As UInteger) As MiviTro.Geometry.gPoint
             Return Internal._reterminal(container_index)
-        End Function
-
-        Public Overrides Function Terminal(Optional ByVal source As LayoutOM = Nothing, Optional ByRef index As UInteger = 0) As MiviTro.Geometry.gPoint
-            Return _Terminal(_index_receiver)
-        End Function
-
-        Public Overrides Function Reterminal(Optional ByVal source As LayoutOM = Nothing, Optional ByRef index As UInteger = 0) As MiviTro.Geometry.gPoint
-            Return _Reterminal(_index_receiver)
         End Function
 
         ''' <summary>
@@ -336,126 +246,6 @@ Namespace Layouts
 
         End Sub
 
-        ''' <summary>
-        ''' Specifies the paging of the circuit. Thus, all conductors
-        ''' external and internal are reveresed. Base on standards, we require them if 
-        ''' page then reset their default direction.
-        ''' </summary>
-        Public Overridable Sub Page(ByVal container_index As UInteger, ByVal index As UInteger, ByVal circuit As CircuitOM, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-            With DirectCast(Me.Atoms, Groups.ContainerN(Of CircuitOM, ContainerType))
-                ' The element's tree node description at index in that container is passed along
-                ' with the circuit's Incomer.
-                Internal._page(container_index, index, circuit.Incomer, ._containers(container_index).ActualStore(index).TreeNode.Description)
-            End With
-            ' Page runs the full layout. PageNoLayout does the same paging but only calls
-            ' AfterModification.
-            _RunLayout(True)
-        End Sub
-
-        Public Overridable Sub PageNoLayout(ByVal container_index As UInteger, ByVal index As UInteger, ByVal circuit As CircuitOM, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-            With DirectCast(Me.Atoms, Groups.ContainerN(Of CircuitOM, ContainerType))
-                Internal._page(container_index, index, circuit.Incomer, ._containers(container_index).ActualStore(index).TreeNode.Description)
-            End With
-            AfterModification()
-        End Sub
-
-        Public Overridable Sub Restore(ByVal container_index As UInteger, ByVal index As UInteger, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-            Internal._restore(container_index, index)
-            ' After a restore or expand the connections are reset across all indexes the circuit's
-            ' phase covers. Collapse lays out dependent devices instead.
-            _reset_connections_from_element_index(index, container_index)
-            _RunLayout(True)
-        End Sub
-
-        Public Overridable Sub Collapse(ByVal container_index As UInteger, ByVal index As UInteger, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-            Internal._collapse(container_index, index)
-            Internal._layout_dependents_devices(container_index, index)
-            _RunLayout(True)
-        End Sub
-
-        Public Overridable Sub CollapseNoLayout(ByVal container_index As UInteger, ByVal index As UInteger, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-            Internal._collapse(container_index, index)
-            Internal._layout_dependents_devices(container_index, index)
-            AfterModification()
-        End Sub
-
-        Public Overridable Sub Expand(ByVal container_index As UInteger, ByVal index As UInteger, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-            Internal._expand(container_index, index)
-            _reset_connections_from_element_index(index, container_index)
-            _RunLayout(True)
-        End Sub
-
-        Public Sub InstallContactDevice(ByVal number_container As UInteger, ByVal device As VDFTypes.Device)
-            Internal._install_my_contact_device(number_container, device)
-            ' Contact device changes update and then only raise a layout request rather than
-            ' running the layout here.
-            Update()
-            RaiseNeedLayout()
-        End Sub
-
-        Public Sub InstallContactDeviceAt(ByVal number_container As UInteger, ByVal device As VDFTypes.Device, ByVal lindex As UInteger)
-            Internal._install_my_contact_device_at(number_container, device, lindex)
-            Update()
-            RaiseNeedLayout()
-        End Sub
-
-        Public Sub RemoveContactDeviceAt(ByVal number_container As UInteger, ByVal lindex As UInteger)
-            Internal._remove_my_contact_device_at(number_container, lindex)
-            Update()
-            RaiseNeedLayout()
-        End Sub
-
-        Public Overridable Sub InstallDevice(ByVal container_index As UInteger, ByVal device As VDFTypes.Device, ByVal index As UInteger)
-            Internal._install_device(container_index, device, index)
-            ' Devices inside the circuit reset connections across the circuit's phase indexes,
-            ' while external devices, CPDs and RCDs below reset only the external device
-            ' connections at index.
-            _reset_connections_from_element_index(index, container_index)
-            _RunLayout(True)
-        End Sub
-
-        Public Overridable Sub InstallExternalDevice(ByVal container_index As UInteger, ByVal device As VDFTypes.Device, ByVal index As UInteger)
-            Internal._install_external_device(container_index, device, index)
-            _reset_connections_external_devices(index, container_index)
-            _RunLayout(True)
-        End Sub
-
-        Public Overridable Sub InstallCPD(ByVal container_index As UInteger, ByVal device As VDFTypes.Device, ByVal index As UInteger)
-            Internal._install_cpd(container_index, device, index)
-            _reset_connections_external_devices(index, container_index)
-            _RunLayout(True)
-        End Sub
-
-        Public Overridable Sub InstallRCD(ByVal container_index As UInteger, ByVal device As VDFTypes.Device, ByVal index As UInteger)
-            Internal._install_rcd(container_index, device, index)
-            _reset_connections_external_devices(index, container_index)
-            _RunLayout(True)
-        End Sub
-
-        Public Overridable Sub InstallDeviceAt(ByVal container_index As UInteger, ByVal device As VDFTypes.Device, ByVal index As UInteger, ByVal lindex As UInteger)
-            Internal._install_device_at(container_index, device, index, lindex)
-            _reset_connections_from_element_index(index, container_index)
-            _RunLayout(True)
-        End Sub
-
-        Public Overridable Sub InstallExternalDeviceAt(ByVal container_index As UInteger, ByVal device As VDFTypes.Device, ByVal index As UInteger, ByVal lindex As UInteger)
-            Internal._install_external_device_at(container_index, device, index, lindex)
-            _reset_connections_external_devices(index, container_index)
-            _RunLayout(True)
-        End Sub
-
-        Public Overridable Sub RemoveDeviceAt(ByVal container_index As UInteger, ByVal index As UInteger, ByVal lindex As UInteger)
-            Internal._remove_device_at(container_index, index, lindex)
-            _reset_connections_from_element_index(index, container_index)
-            _RunLayout(True)
-        End Sub
-
-        Public Overridable Sub RemoveExternalDeviceAt(ByVal container_index As UInteger, ByVal index As UInteger, ByVal lindex As UInteger)
-            Internal._remove_external_device_at(container_index, index, lindex)
-            _reset_connections_external_devices(index, container_index)
-            _RunLayout(True)
-        End Sub
-
         Public Overridable Sub RemoveCPD(ByVal container_index As UInteger, ByVal index As UInteger, ByVal lindex As UInteger, ByRef _label_properties As VDFTypes.LabelProperties)
             Internal._remove_cpd(container_index, index, lindex)
             _reset_connections_external_devices(index, container_index)
@@ -494,14 +284,6 @@ Namespace Layouts
 
         Public Overrides Sub LayoutDependentReceiver(ByVal _r As Algo.Relative)
             Internal._layout_dependent_receiver(_r, 0)
-        End Sub
-
-        Protected Overrides Sub LayoutDependentDevices()
-            Internal._layout_dependents_devices()
-        End Sub
-
-        Protected Overridable Sub _LayoutDependentDevices(ByVal container_index As UInteger)
-            Internal._layout_dependents_devices(container_index)
         End Sub
 
     End Class

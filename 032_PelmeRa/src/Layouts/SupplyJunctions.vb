@@ -1,4 +1,4 @@
-Imports Algo
+Imports PelmeRa.Layouts.Algo
 Imports ElectricalOMCommon
 Imports ElectricalOMCommon.Tree
 Imports PelmeRa.Elements
@@ -14,7 +14,7 @@ Namespace Layouts
     ''' and context must stay for deserialization to work.
     ''' </summary>
     <Serializable()>
-    Public Class _1PhExtensionSwitchboard
+    Partial Public Class _1PhExtensionSwitchboard
         Inherits ExtensionSwitchboard(Of ContainerST1(Of CircuitOM))
 
         ''' <summary>
@@ -38,16 +38,6 @@ Namespace Layouts
 
         End Sub
 
-        Public Sub New(ByVal source_kind As String,
-                       ByVal T1 As Relative)
-            MyBase.New(source_kind, T1)
-
-        End Sub
-        Public Sub New(ByVal cp As _1PhExtensionSwitchboard,
-                       ByVal _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-        End Sub
-
 #End Region
 
     End Class
@@ -57,7 +47,7 @@ Namespace Layouts
     ''' single-phase version.
     ''' </summary>
     <Serializable()>
-    Public Class _3PhExtensionSwitchboard
+    Partial Public Class _3PhExtensionSwitchboard
         Inherits ExtensionSwitchboard(Of WaysContainerST3(Of CircuitOM))
 
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
@@ -77,16 +67,6 @@ Namespace Layouts
 
         End Sub
 
-        Public Sub New(ByVal source_kind As String,
-                       ByVal T1 As Relative)
-            MyBase.New(source_kind, T1)
-
-        End Sub
-        Public Sub New(ByVal cp As _3PhExtensionSwitchboard,
-                       ByVal _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-        End Sub
-
 #End Region
 
     End Class
@@ -95,7 +75,7 @@ Namespace Layouts
     ''' Single-phase main switchboard on a ContainerST1.
     ''' </summary>
     <Serializable()>
-    Public Class _1PhSwitchBoard
+    Partial Public Class _1PhSwitchBoard
         Inherits SwitchBoard(Of ContainerST1(Of CircuitOM))
 
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
@@ -115,16 +95,6 @@ Namespace Layouts
 
         End Sub
 
-        Public Sub New(ByVal source_kind As String,
-                       ByVal T1 As Relative)
-            MyBase.New(source_kind, T1)
-
-        End Sub
-        Public Sub New(ByVal cp As _1PhSwitchBoard,
-                       ByVal _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-        End Sub
-
 #End Region
 
     End Class
@@ -133,7 +103,7 @@ Namespace Layouts
     ''' Three-phase main switchboard on a WaysContainerST3.
     ''' </summary>
     <Serializable()>
-    Public Class _3PhSwitchBoard
+    Partial Public Class _3PhSwitchBoard
         Inherits SwitchBoard(Of WaysContainerST3(Of CircuitOM))
 
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
@@ -153,16 +123,6 @@ Namespace Layouts
 
         End Sub
 
-        Public Sub New(ByVal source_kind As String,
-                       ByVal T1 As Relative)
-            MyBase.New(source_kind, T1)
-
-        End Sub
-        Public Sub New(ByVal cp As _3PhSwitchBoard,
-                       ByVal _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-        End Sub
-
 #End Region
 
     End Class
@@ -172,7 +132,7 @@ Namespace Layouts
     ''' conductors are kept, follows from the kind and number of supplies it holds.
     ''' </summary>
     <Serializable()>
-    Public Class BaseExtensionSwitchboard(Of SourceType As {Class, New, FeederOM}, ContainerType As {New, BasicContainer(Of CircuitOM)})
+    Partial Public Class BaseExtensionSwitchboard(Of SourceType As {Class, New, FeederOM}, ContainerType As {New, BasicContainer(Of CircuitOM)})
         Inherits SourceToSupply(Of SourceType, ContainerType)
         Implements BaseExtensionSwitchboardOM
 
@@ -205,15 +165,6 @@ Namespace Layouts
             MyBase.New(source_kind, T1)
             __acting_extension = True And Not Functions.SkipExtensionForImportSpeed
         End Sub
-        ''' <summary>
-        ''' The copy constructors also leave __acting_extension to the base and never consult
-        ''' SkipExtensionForImportSpeed.
-        ''' </summary>
-        Public Sub New(ByVal cp As BaseExtensionSwitchboard(Of SourceType, ContainerType),
-                       ByVal _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-
-        End Sub
 
         Public Sub New(ByVal cp As BaseExtensionSwitchboard(Of SourceType, ContainerType))
             MyBase.New(cp)
@@ -221,15 +172,6 @@ Namespace Layouts
 
 #End Region
 
-        Protected Overrides Function _add_connection_node(_node As element) As Object
-            ' Only a db that is a junction box, a transformer or a UPS becomes a connection node.
-            ' Or does not short-circuit, so all three checks run on every db. The Boolean is
-            ' returned boxed as Object.
-            Return TypeOf _node Is db AndAlso
-                (_is_junction_box(_node) Or
-                _is_transformer(_node) Or
-                _is_ups(_node))
-        End Function
 
         Protected Overrides Function _treat_connection_before_installation(ByVal _connection As ExtensionBoardOM) As Boolean
 
@@ -247,16 +189,7 @@ Namespace Layouts
                                              Return (TryCast(CType(_circuit, Object), SingleSourceOM) Is Nothing)
                                          End Function).Count > 1
         End Function
-        ''' <summary>
-        ''' Runs after the flag is settled. Conductors are deleted only when the board is still
-        ''' acting as an extension.
-        ''' </summary>
-        Protected Sub _post_reset_acting_extension()
-            ' Records undo state before the flags or conductors change.
-            _check_undo()
-            If __acting_extension Then DeleteConductors()
-        End Sub
-        Protected Sub _reset_acting_extension()
+        Protected Sub _reset_acting_extension() Implements BaseExtensionSwitchboardOM._reset_acting_extension
             _check_undo()
             ' With more than one non-single-source supply the board stops drawing as an extension,
             ' and __formerly_extension records that it used to be one. For example, two feeder
@@ -291,31 +224,6 @@ Namespace Layouts
             _reset_acting_extension()
 
         End Sub
-        ''' <summary>
-        ''' Each clone variant builds this exact generic type through the matching copy constructor.
-        ''' Derived classes that need their own type returned must override all three.
-        ''' </summary>
-        Public Overrides Function clone() As ExposedOM
-            Return New BaseExtensionSwitchboard(Of SourceType, ContainerType)(Me)
-        End Function
-
-        Public Overrides Function clone_no_children() As ExposedLayoutOM
-            Return New BaseExtensionSwitchboard(Of SourceType, ContainerType)(Me, InitializationMethod.Normal)
-        End Function
-
-        Public Overrides Function clone_for_new_supply() As ExposedLayoutOM
-            Return New BaseExtensionSwitchboard(Of SourceType, ContainerType)(Me, InitializationMethod._CopyForNewSupply)
-        End Function
-        ''' <summary>
-        ''' The node argument is ignored, and the same fixed argument is always passed on.
-        ''' </summary>
-        Public Overrides Sub ShowConductor(ByVal node As TreeNode)
-            _ShowConductor(False)
-        End Sub
-
-        Public Overrides Sub HideConductor()
-            _HideConductor(False)
-        End Sub
 
 
     End Class
@@ -325,7 +233,7 @@ Namespace Layouts
     ''' container type varies between phase versions.
     ''' </summary>
     <Serializable()>
-    Public Class ExtensionSwitchboard(Of ContainerType As {New, BasicContainer(Of CircuitOM)})
+    Partial Public Class ExtensionSwitchboard(Of ContainerType As {New, BasicContainer(Of CircuitOM)})
         Inherits BaseExtensionSwitchboard(Of BasicFeeder(Of MultiPowerSource, PolyLine), ContainerType)
 
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
@@ -344,31 +252,9 @@ Namespace Layouts
             MyBase.New(source_kind)
         End Sub
 
-        Public Sub New(ByVal source_kind As String,
-                       ByVal T1 As Relative)
-            MyBase.New(source_kind, T1)
-        End Sub
-        Public Sub New(ByVal cp As ExtensionSwitchboard(Of ContainerType),
-                       ByVal _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-
-        End Sub
-
         Public Sub New(ByVal cp As ExtensionSwitchboard(Of ContainerType))
             MyBase.New(cp)
         End Sub
-
-        Public Overrides Function clone() As ExposedOM
-            Return New ExtensionSwitchboard(Of ContainerType)(Me)
-        End Function
-
-        Public Overrides Function clone_no_children() As ExposedLayoutOM
-            Return New ExtensionSwitchboard(Of ContainerType)(Me, InitializationMethod.Normal)
-        End Function
-
-        Public Overrides Function clone_for_new_supply() As ExposedLayoutOM
-            Return New ExtensionSwitchboard(Of ContainerType)(Me, InitializationMethod._CopyForNewSupply)
-        End Function
 #End Region
 
     End Class
@@ -376,7 +262,7 @@ Namespace Layouts
     ''' Three-phase supplies junction on a WaysContainerST3.
     ''' </summary>
     <Serializable()>
-    Public Class _3PhSuppliesJunction
+    Partial Public Class _3PhSuppliesJunction
         Inherits BaseSuppliesJunction(Of WaysContainerST3(Of CircuitOM))
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
@@ -392,21 +278,12 @@ Namespace Layouts
         Public Sub New(ByVal source_kind As String)
             MyBase.New(source_kind)
         End Sub
-
-
-        Public Sub New(ByVal source_kind As String,
-                      ByVal T1 As Relative)
-            MyBase.New(source_kind, T1)
-        End Sub
-        Public Sub New(ByVal cp As _3PhSuppliesJunction, ByVal _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-        End Sub
     End Class
     ''' <summary>
     ''' Single-phase supplies junction on a ContainerST1.
     ''' </summary>
     <Serializable()>
-    Public Class _1PhSuppliesJunction
+    Partial Public Class _1PhSuppliesJunction
         Inherits BaseSuppliesJunction(Of ContainerST1(Of CircuitOM))
         Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
@@ -421,16 +298,6 @@ Namespace Layouts
             MyBase.New(source_kind)
         End Sub
 
-
-        Public Sub New(ByVal source_kind As String,
-                      ByVal T1 As Relative)
-            MyBase.New(source_kind, T1)
-        End Sub
-
-        Public Sub New(ByVal cp As _1PhSuppliesJunction, ByVal _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-        End Sub
-
     End Class
 
 
@@ -439,7 +306,7 @@ Namespace Layouts
     ''' none of the extension flag logic.
     ''' </summary>
     <Serializable()>
-    Public Class BaseSuppliesJunction(Of ContainerType As {New, BasicContainer(Of CircuitOM)})
+    Partial Public Class BaseSuppliesJunction(Of ContainerType As {New, BasicContainer(Of CircuitOM)})
         Inherits SourceToSupply(Of BasicFeeder(Of MultiPowerSource, PolyLine), ContainerType)
 
 
@@ -461,41 +328,12 @@ Namespace Layouts
             __acting_extension = False
         End Sub
 
-        Public Sub New(ByVal source_kind As String,
-                       ByVal T1 As Relative)
-            MyBase.New(source_kind, T1)
-            __acting_extension = False
-        End Sub
-        Public Sub New(ByVal cp As BaseSuppliesJunction(Of ContainerType),
-                      ByVal _initialization_method As InitializationMethod)
-            MyBase.New(cp, _initialization_method)
-
-        End Sub
-
         Public Sub New(ByVal cp As BaseSuppliesJunction(Of ContainerType))
             MyBase.New(cp)
         End Sub
 
 #End Region
 
-        Public Overrides Function clone() As ExposedOM
-            Return New BaseSuppliesJunction(Of ContainerType)(Me)
-        End Function
-
-        Public Overrides Function clone_no_children() As ExposedLayoutOM
-            Return New BaseSuppliesJunction(Of ContainerType)(Me, InitializationMethod.Normal)
-        End Function
-
-        Public Overrides Function clone_for_new_supply() As ExposedLayoutOM
-            Return New BaseSuppliesJunction(Of ContainerType)(Me, InitializationMethod._CopyForNewSupply)
-        End Function
-        Public Overrides Sub ShowConductor(ByVal node As TreeNode)
-            _ShowConductor(False)
-        End Sub
-
-        Public Overrides Sub HideConductor()
-            _HideConductor(False)
-        End Sub
 
 
     End Class

@@ -8,7 +8,7 @@ Imports PelmeRa.Primitives
 Imports PelmeRa.Elements
 
 Namespace Layouts
-    <Serializable()> Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
+    Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM, ISerializable
     End Class
@@ -17,18 +17,8 @@ Namespace Layouts
     ''' Transfer-switch layout. Each closing operation redraws the switch symbol after the base has
     ''' changed which board is closed.
     ''' </summary>
-    <Serializable()> Public Class TransferSwitch(Of ContainerType As {BasicContainer(Of CircuitOM), New})
+    Partial Public Class TransferSwitch(Of ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits Layouts.SourceToSupply(Of Elements.BasicFeeder(Of VDFTypes.TransferSwitch, VDFTypes.PolyLine), ContainerType)
-        ''' <summary>
-        ''' Adds no fields of its own, so the base writes everything and the deserialization
-        ''' constructor only forwards.
-        ''' </summary>
-        Public Overrides Sub GetObjectData(info As SerializationInfo, context As StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(info As SerializationInfo, context As StreamingContext)
-            MyBase.new(info, context)
-        End Sub
         Public Sub New(ByVal source_kind As String)
             MyBase.New(source_kind)
         End Sub
@@ -41,48 +31,16 @@ Namespace Layouts
         Public Sub New(ByVal cp As TransferSwitch(Of ContainerType), ByVal _initialization_method As Elements.InitializationMethod)
             MyBase.New(cp, _initialization_method)
         End Sub
-        ''' <summary>
-        ''' The base call runs first so _draw_transfer_switch draws the state it leaves; reversing
-        ''' the order would draw the previous state.
-        ''' </summary>
-        Public Overrides Sub MakeClosedForNextSwitchboard()
-            MyBase.MakeClosedForNextSwitchboard()
-            Internal._draw_transfer_switch()
-        End Sub
-        Public Overrides Sub MakeClosedForPreviousSwitchboard()
-            MyBase.MakeClosedForPreviousSwitchboard()
-            Internal._draw_transfer_switch()
-        End Sub
-        ''' <summary>
-        ''' u selects the other switchboard and is passed through unchanged; the redraw follows for
-        ''' the same reason as above.
-        ''' </summary>
-        Public Overrides Sub MakeClosedOtherSwitchboard(u As UInteger)
-            MyBase.MakeClosedOtherSwitchboard(u)
-            Internal._draw_transfer_switch()
-        End Sub
         Public Overrides Function clone() As Primitives.ExposedOM
             Return New TransferSwitch(Of ContainerType)(Me)
-        End Function
-        Public Overrides Function clone_no_children() As Primitives.ExposedLayoutOM
-            Return New TransferSwitch(Of ContainerType)(Me, Elements.InitializationMethod.Normal)
-        End Function
-        Public Overrides Function clone_for_new_supply() As Primitives.ExposedLayoutOM
-            Return New TransferSwitch(Of ContainerType)(Me, Elements.InitializationMethod.NewSupply)
         End Function
     End Class
     ''' <summary>
     ''' Single-phase form over ContainerST1. It only forwards constructors and inherits
     ''' serialization and cloning.
     ''' </summary>
-    <Serializable()> Public Class _1PhTransferSwitch
+    Partial Public Class _1PhTransferSwitch
         Inherits TransferSwitch(Of Groups.ContainerST1(Of CircuitOM))
-        Public Overrides Sub GetObjectData(info As SerializationInfo, context As StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(info As SerializationInfo, context As StreamingContext)
-            MyBase.new(info, context)
-        End Sub
         Public Sub New(ByVal source_kind As String)
             MyBase.New(source_kind)
         End Sub
@@ -97,14 +55,8 @@ Namespace Layouts
     ''' Three-phase form over WaysContainerST3. It only forwards constructors and inherits
     ''' serialization and cloning.
     ''' </summary>
-    <Serializable()> Public Class _3PhTransferSwitch
+    Partial Public Class _3PhTransferSwitch
         Inherits TransferSwitch(Of Groups.WaysContainerST3(Of CircuitOM))
-        Public Overrides Sub GetObjectData(info As SerializationInfo, context As StreamingContext)
-            MyBase.GetObjectData(info, context)
-        End Sub
-        Public Sub New(info As SerializationInfo, context As StreamingContext)
-            MyBase.new(info, context)
-        End Sub
         Public Sub New(ByVal source_kind As String)
             MyBase.New(source_kind)
         End Sub

@@ -32,10 +32,10 @@ Namespace Layouts
         ''' _copy.Tag must hold a LayoutOM, or the cast throws. This binds it to the document, and
         ''' the post-op counterpart removes its figure again.
         ''' </summary>
-        Public Shared Function _treat_db_for_downstream_switchboards_pre_op(_document As vdDocument, ByRef _copy As ElectricalOMCommon.DistributionBoard)
+        Public Shared Function _treat_db_for_downstream_switchboards_pre_op(_document As vdDocument, ByRef _copy As ElectricalOMCommon.db)
             CType(_copy.Tag, LayoutOM).Document = _document
         End Function
-        Public Shared Function _treat_db_for_downstream_switchboards_post_op(_document As vdDocument, ByRef _copy As ElectricalOMCommon.DistributionBoard)
+        Public Shared Function _treat_db_for_downstream_switchboards_post_op(_document As vdDocument, ByRef _copy As ElectricalOMCommon.db)
             CType(_copy.Tag, LayoutOM).RemoveFigure()
         End Function
 
@@ -310,7 +310,7 @@ Namespace Layouts
             Return _result
         End Function
 
-        Public Shared Sub _join_section_with_circuit(_circuit As GroupOM, node As ElectricalOMCommon.DistributionBoard)
+        Public Shared Sub _join_section_with_circuit(_circuit As GroupOM, node As ElectricalOMCommon.db)
             Elements.Functions._join_node_with_circuit(_circuit, node)
         End Sub
         ''' <summary>

@@ -41,5 +41,7 @@ Public Interface BaseOM
     ''' _pCallback is a nested delegate type, so implementers are not required to provide it.
     ''' </summary>
     Delegate Sub _pCallback()
+    Sub _Defaults()
+    WriteOnly Property QuickDisplacement As Object
 End Interface
 End Namespace

@@ -55,6 +55,8 @@ Public Interface BusBarTrunkingSectionOM
     Sub RemoveHasOccupiedSupplyBySwitchboardForCopy()
 
     Function CheckToAllowAvailableSupply() As Boolean
+    Sub _layout_for_this_section()
+    Function _obtain_managed_dbs_internal(_atoms As Groups.BasicContainer(Of CircuitOM), _switchboards As Groups.BasicContainer(Of CircuitOM), ByRef _pairs As List(Of Layouts.Algo.Triplet), _inclusive As Boolean, _offset As UInteger) As IEnumerable(Of CircuitOM)
 
 End Interface
 End Namespace

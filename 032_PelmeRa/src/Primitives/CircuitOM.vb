@@ -154,5 +154,59 @@ Public Interface CircuitOM
     ''' </summary>
     Sub RaiseRefreshAllDevicesCable(ByVal doCable As Boolean, ByVal doCPD As Boolean, ByVal doRCD As Boolean, ByVal doIncomerSC As Boolean, ByVal doIncomerEarth As Boolean, ByVal doIncomerIsolator As Boolean)
     Sub MakeAutoModeSilent()
+    Sub _add_group_all_below()
+    Sub _db_cable_change(_db As CircuitOM)
+    Sub _deserialize_vdgroup(info As Runtime.Serialization.SerializationInfo)
+    Function _downstream(_circuit As CircuitOM) As Boolean
+    Sub _DrawGrips()
+    Property _forced_display As Boolean
+    Sub _handle_vdgroup_deserialized()
+    Property _hidden_for_normal_mode As Boolean
+    Function _obtain_clone_with_treenode(circuit As CircuitOM) As CircuitOM
+    Sub _on_vdgroup_deserialized_callback(_list As ExtendedList)
+    Sub _page_post_op()
+    Sub _preconnection()
+    Function _reference_altitude_level() As Integer
+    Sub _Remove(ByVal where As CircuitOM, Optional ByVal dispose As Boolean = True)
+    Sub _remove_group_all_below()
+    Sub _ROrder()
+    Sub _serialize_vdgroup(info As Runtime.Serialization.SerializationInfo)
+    Function _side(ByVal _index As UInteger) As VDFTypes.FeederSide
+    Sub _untethered_entities(ByRef _vdEntities As List(Of MiviTro.Professional.vdPrimaries.vdFigure))
+    Sub _update_leveled_shapes_to_vdgroup(ByVal _circuit As CircuitOM, ByVal _levels As Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder))
+    Function _upstream(_circuit As CircuitOM) As Boolean
+    Sub _virtual_connect_handlers()
+    Sub _virtual_disconnect_handlers()
+    Sub AddFigures()
+    Property BoundingBox As Box
+    WriteOnly Property c_Origin As gPoint
+    Property Conductor(index As UInteger) As ConductorOM
+    ReadOnly Property ConductorExtent As Double
+    Property coord As Elements.IntRef()
+    Property coord_no_order As Elements.IntRef()
+    ReadOnly Property Coupled As Boolean
+    Property Deleted As Boolean
+    Sub DisableForceLayout(_guid As Guid)
+    Property Document As vdDocument
+    Property ForcedIncomerOrientation As Boolean
+    Function ForceLayout() As Guid
+    Property IsManualMode As Boolean
+    ReadOnly Property LayoutForced As Boolean
+    ReadOnly Property List As Groups.BasicContainer(Of CircuitOM)
+    ReadOnly Property ListAllSwitchboards As Groups.BasicContainer(Of CircuitOM)
+    ReadOnly Property ListSwitchboards As Groups.BasicContainer(Of CircuitOM)
+    Property NeedsNewVDGroup As Boolean
+    Property NeedsRedocumentFigures As Boolean
+    Property Origin(Optional ByVal _cond As Boolean = False) As gPoint
+    ReadOnly Property Parent As CircuitOM
+    Property Phase As Elements.Phase
+    WriteOnly Property QuickDisplacement As Object
+    Property Rearrangement As Boolean
+    Property Source As Object
+    ReadOnly Property Supply As CircuitOM
+    ReadOnly Property Tag As CircuitOM
+    Property TGroup As List(Of CircuitOM)
+    Sub _number_and_phase(ByRef _num As Integer, ByRef _single_ph As Boolean)
+    Property TreeNode As Tree.TreeNode
 End Interface
 End Namespace

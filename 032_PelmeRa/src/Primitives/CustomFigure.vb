@@ -4,5 +4,7 @@ Namespace Primitives
 ''' </summary>
 Public Interface CustomFigure
     Sub SetKind(ByVal kind As String)
+    ReadOnly Property _BoxDB As Box
+    Sub _Defaults()
 End Interface
 End Namespace

@@ -190,6 +190,16 @@ Public Interface DeviceManager
     ''' Maps a UInt32 index to another UInt32, so its result can never be negative.
     ''' </summary>
     Function _normalize_index(ByVal _index As UInt32) As UInt32
+    Function _resize_for_junction(extent As Double) As Object
+    Function getDevicesOfWay(inx As Integer, isSpare As Boolean) As List(Of Object)
+    Function getPlaceHolderOfWay(inx As Integer, isSpare As Boolean) As Placeholder
+    Function getPlaceHolders() As List(Of VDFTypes.Device)
+    Function getSPDs() As List(Of VDFTypes.Device)
+    Function PhaseLabel_1() As String
+    Function PhaseLabel_2() As String
+    Function PhaseLabel_3() As String
+    ReadOnly Property _insert_box As Box
+    Sub _presentation_mode_mirror_post_op(_original As CircuitOM)
 
 
 End Interface

@@ -30,6 +30,11 @@ Public Interface ExtendableOM
     ''' </summary>
     Sub ExtendBySwitchboard(ByVal _extension As SwitchBoardOM)
     Sub ExtendBySwitchboard(ByVal _extension As SwitchBoardOM, ByVal index As Int32)
+    Sub _replace_extension(extension As CircuitOM)
+    Function InstallJunctionBox(ByVal extension_kind As String, ByVal index As UInteger, ByVal _node As ElectricalOMCommon.Tree.TreeNode) As Object
+    Function InstallMotorStarter(ByVal extension_kind As String, ByVal index As UInteger, ByVal _node As ElectricalOMCommon.Tree.TreeNode) As Object
+    Function InstallTransformer(ByVal extension_kind As String, ByVal index As UInteger, ByVal _node As ElectricalOMCommon.Tree.TreeNode) As Object
+    Sub LayoutFinalCircuit(circuit As CircuitOM, index As UInt32, Optional _handle_adjustment As Boolean = True)
 
 End Interface
 End Namespace

@@ -24,5 +24,6 @@ Public Interface ExtensionBoardOM
     Sub _layout_final_circuits(ByVal _source_box As Box, ByVal _final_circuits As List(Of CircuitOM))
     Sub _draw_conductors_extension_board()
     Sub _apply_fields_normal_layout()
+    Property _acting_extension As Boolean
 End Interface
 End Namespace

@@ -65,5 +65,28 @@ Public Interface FeederOM
     Sub ChangeExternalDeviceLabelOrientationAt(_module As UInt32, _lindex As UInt32, Optional _side As FeederSide = FeederSide.One)
     Sub MoveDeviceLabelAt(_module As UInt32, _lindex As UInt32, _cursor_pos As gPoint, Optional _side As FeederSide = FeederSide.One)
     Sub MoveExternalDeviceLabelAt(_module As UInt32, _lindex As UInt32, _cursor_pos As gPoint, Optional _side As FeederSide = FeederSide.One)
+    Sub CPDHandler()
+    Sub HandleSpecialDeviceFour()
+    Sub HandleSpecialDeviceOne()
+    Sub HandleSpecialDeviceThree()
+    Sub HandleSpecialDeviceTwo()
+    Sub HideConductor()
+    Sub IncomerEarthHandler(node As Object, index As UInt32)
+    Sub IncomerIsolatorHandler(node As ElectricalOMCommon.db, index As UInt32)
+    Sub IncomerSCHandler(node As Object, index As UInt32)
+    Sub InstallSpecialDeviceFour(ByVal _device As VDFTypes.Device, ByVal _lindex As Object, ByVal _label_properties As LabelProperties)
+    Sub InstallSpecialDeviceOne(ByVal _device As VDFTypes.Device, ByVal _lindex As Object, ByVal _label_properties As LabelProperties)
+    Sub InstallSpecialDeviceThree(ByVal _device As VDFTypes.Device, ByVal _lindex As Object, ByVal _label_properties As LabelProperties)
+    Sub InstallSpecialDeviceTwo(ByVal _device As VDFTypes.Device, ByVal _lindex As Object, ByVal _label_properties As LabelProperties)
+    Sub RemoveSpecialDeviceFour(ByRef _lindex As Object, ByRef _label_properties As LabelProperties)
+    Sub RemoveSpecialDeviceOne(ByRef _lindex As Object, ByRef _label_properties As LabelProperties)
+    Sub RemoveSpecialDeviceThree(ByRef _lindex As Object, ByRef _label_properties As LabelProperties)
+    Sub RemoveSpecialDeviceTwo(ByRef _lindex As Object, ByRef _label_properties As LabelProperties)
+    Sub ShowConductor()
+    Function Way(ByVal u As UInt16, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) As gPoint
+    ReadOnly Property ConductorShown As Boolean
+    Property Floating As Boolean
+    Property Internal As Object
+    Property NoInitialLayout As Boolean
 End Interface
 End Namespace

@@ -201,6 +201,13 @@ Public Interface GroupOM
     Delegate Function _pCutPaste(where As CircuitOM, gps As gPoints) As Object
     Delegate Function _pCutPasteAt(where As CircuitOM, idx As Integer, gps As gPoints) As Object
     Delegate Function _pReplace(where As CircuitOM, offset As gPoint, gps As gPoints) As Object
+    Function _get_custom_way_label_from_node(ByVal node As ElectricalOMCommon.element) As String
+    Sub _reset_occupied_ways(ByVal _atoms As Groups.BasicContainer(Of CircuitOM), ByVal _managed_switchboards As Groups.BasicContainer(Of CircuitOM), ByVal _all_switchboards As Groups.BasicContainer(Of CircuitOM))
+    ReadOnly Property BegunDispose As Boolean
+    Function DisableRaiseNeedLayout() As Guid
+    Sub EnableRaiseNeedLayout(_guid As Guid)
+    Property NeedsLayout(_side As VDFTypes.FeederSide) As Boolean
+    Property NeedsRaiseNeedLayout As Boolean
 
 End Interface
 End Namespace

@@ -466,6 +466,43 @@ Namespace Primitives
 		Property _disableDisplacmentForReconnectinOrphan As Boolean
 
 		Sub refreshIncomerDevices()
+      Function _allowable_activation(_u As UInteger) As Boolean
+      Sub _call_downstream_change_of_index_post_op()
+      Function _check_move_above(_from_function As Object, _drop_node As ElectricalOMCommon.element, _target_node As ElectricalOMCommon.element, ByRef _target_node_circuit_index As Integer, ByRef _drop_node_circuit_index As Integer, ByRef _future_drop_node_circuit_index As Integer, ByRef _step_size As Integer, _atoms As Groups.BasicContainer(Of CircuitOM), _managed_switchboards As Groups.BasicContainer(Of CircuitOM), _all_switchboards As Groups.BasicContainer(Of CircuitOM), Optional spare_index As Integer = -1) As Boolean
+      Function _check_move_below(ByVal _from_function As Object, ByVal _drop_node As ElectricalOMCommon.element, ByVal _target_node As ElectricalOMCommon.element, ByRef _target_node_circuit_index As Integer, ByRef _drop_node_circuit_index As Integer, ByRef _future_drop_node_circuit_index As Integer, ByRef _step_size As Integer, ByVal _atoms As Groups.BasicContainer(Of CircuitOM), ByVal _managed_switchboards As Groups.BasicContainer(Of CircuitOM), ByVal _all_switchboards As Groups.BasicContainer(Of CircuitOM), Optional ByVal spare_index As Integer = -1) As Boolean
+      Function _condition_for_clear_way(_kc As CircuitOM) As Boolean
+      Function _convert_board_type(node As DistributionBoard) As LayoutOM
+      Sub _NodeRemovedAt(idx As Integer)
+      Sub _PageExistingLayerInternal(circuit As CircuitOM, index As UInteger, layer As vdLayer)
+      Function _pre_shift_check(_f As Object, _start_index As Integer, _stop_index As Integer, _step As Integer, _all_switchboards As Groups.BasicContainer(Of CircuitOM), Optional _treated_circuit As CircuitOM = Nothing) As Boolean
+      Sub _pre_shift_op(ByRef _to_function As Object, ByRef _from_function As Object, ByRef _feeder As Object, ByRef _feeder_clone As Object, ByRef _atoms As Groups.BasicContainer(Of CircuitOM), ByRef _managed_switchboards As Groups.BasicContainer(Of CircuitOM), ByRef _all_switchboards As Groups.BasicContainer(Of CircuitOM))
+      Sub _replace_all_conductor_paddings(_new_circuit As CircuitOM)
+      Sub _shift_circuits(ByVal _start_index As Integer, ByVal _stop_index As Integer, ByVal _step As Integer, ByVal _atoms As Groups.BasicContainer(Of CircuitOM), ByVal _managed_switchboards As Groups.BasicContainer(Of CircuitOM), ByVal _all_switchboards As Groups.BasicContainer(Of CircuitOM), Optional ByVal _adjustment_for_upward_shift As Boolean = False)
+      Property pX As Double
+      Property pY As Double
+      Function Terminal(Optional ByVal _source As LayoutOM = Nothing, Optional ByRef index As UInt32 = CType(Nothing, UInt32)) As gPoint
+      Property Untethered As Boolean
+      Sub _AddNode(node As Tree.TreeNode)
+      Sub _draw_conductors_extension_board()
+      Sub _layout_final_circuits(ByVal _source_box As Box, ByVal _final_circuits As List(Of CircuitOM))
+      Sub _NodeRemoved(node As Tree.TreeNode)
+      Sub _NodeRemovedNoDisposal(node As Tree.TreeNode)
+      Function _number_of_switches_from_sb(_sb As SwitchBoardOM) As UInteger
+      Property _Origin As gPoint
+      Sub _post_shift_op_indexes(ByVal _start_index As Int32, ByVal _stop_index As Int32, ByVal _step As Int32, ByVal _atoms As Groups.BasicContainer(Of Primitives.CircuitOM), ByVal _managed_switchboards As Groups.BasicContainer(Of Primitives.CircuitOM), ByVal _all_switchboards As Groups.BasicContainer(Of Primitives.CircuitOM), Optional ByVal _finish As Boolean = True)
+      Sub _post_shift_op_orientation(ByVal _start_index As Int32, ByVal _stop_index As Int32, ByVal _step As Int32, ByVal _atoms As Groups.BasicContainer(Of Primitives.CircuitOM), ByVal _managed_switchboards As Groups.BasicContainer(Of Primitives.CircuitOM), ByVal _all_switchboards As Groups.BasicContainer(Of Primitives.CircuitOM))
+      Sub _prepare_to_be_orphaned()
+      Sub _reset_conductor_padding_with_reorientation_alt()
+      Sub _reset_conductor_padding_with_reorientation_internal(ByVal _supply As Primitives.LayoutOM, ByVal _index As UInt32)
+      Function _way_of_circuit_in_switchboard(ByVal circuit As CircuitOM, ByVal phase_type As Integer, Optional db_style As Boolean = False) As Integer
+      Property BoundingBoxForConductors As Box
+      Property BoundingBoxNoIncomer As Box
+      ReadOnly Property Collapsed(ByVal idx As Integer) As Boolean
+      Property CoupledNoSource As Boolean
+      Sub ReorientateDependentsInclusive(ByVal _list As System.Collections.Generic.List(Of Primitives.CircuitOM))
+      Sub ReorientateDependentsRestricted(ByVal _list As System.Collections.Generic.List(Of Primitives.CircuitOM))
+      Property switch_board As Object
+      Sub SymbolUpdate()
 	End Interface
 
 	Public Interface SingleSourceOM
@@ -486,6 +523,7 @@ Namespace Primitives
 		Sub _force_remove_as_switchboard()
 
 		Function IsHiddenSupply() As Boolean
+     Property _switch_board As SwitchBoardOM
 
 	End Interface
 

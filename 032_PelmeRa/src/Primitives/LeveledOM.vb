@@ -72,5 +72,6 @@ Namespace Primitives
 		Sub _update_graphics()
 
 		Sub _alt_update_graphics()
+     Property _padding_between_levels As Double
 	End Interface
 End Namespace

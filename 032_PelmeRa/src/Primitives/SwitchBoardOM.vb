@@ -686,6 +686,36 @@ Namespace Primitives
         Function HasParallelActiveSource(active_source As supply) As Boolean
 
         Sub CopySupplySideDevices(_to_swb As SwitchBoardOM)
+        Property _active_switchboard As Boolean
+        Sub _ChangeDeviceLabelOrientationAt(ByVal index As Integer, ByVal lindex As UInt32)
+        Sub _ChangeExternalDeviceLabelOrientationAt(ByVal index As Integer, ByVal lindex As UInt32)
+        Function _downstream_for_layout_management(ByVal _circuit As Global.PelmeRa.Primitives.CircuitOM) As Boolean
+        Function _has_leveled_supply_internal() As Boolean
+        Property _IsImediatedCouplingSection As Boolean
+        Sub _MoveDeviceLabelAt(ByVal index As Integer, ByVal lindex As UInt32, ByVal _cursor_pos As gPoint)
+        Sub _MoveExternalDeviceLabelAt(ByVal index As Integer, ByVal lindex As UInt32, ByVal _cursor_pos As gPoint)
+        Sub _place_next_switchboard()
+        Sub _post_make_closed_other_op()
+        Sub _post_make_closed_other_op_couling_boards()
+        Function _show_tie_feeding_device(node As ElectricalOMCommon.element, _cpd As Boolean) As Boolean
+        Sub _supply_container_resized_handler(ByVal u As UInteger, ByVal _container As Groups.BasicContainer(Of CircuitOM))
+        Function CouplerContainsSwitchBoard(ByVal check As SwitchBoardOM) As Boolean
+        Function getParallelDBsToCalc(parallelsources As List(Of ElectricalOMCommon.supply)) As Dictionary(Of db, ElectricalOMCommon.supply)
+        Sub InstallCPD(ByVal device As VDFTypes.Device, ByVal index As Integer)
+        Sub InstallDeviceAt(ByVal device As VDFTypes.Device, ByVal index As Integer, ByVal lindex As UInt32)
+        Sub InstallExternalDevice(ByVal device As VDFTypes.Device, ByVal index As Integer)
+        Sub InstallExternalDeviceAt(ByVal device As VDFTypes.Device, ByVal index As Integer, ByVal lindex As UInt32)
+        Function InstallPowerSupplyLast(root_container As RootContainer, type As Integer, Optional _special_treatment As Boolean = False, Optional dc As Boolean = False, Optional _undo_active As Boolean = True) As SingleSource
+        Sub InstallRCD(ByVal device As VDFTypes.Device, ByVal index As Integer)
+        ReadOnly Property InternalThis As Object
+        ReadOnly Property IsCoupled As Boolean
+        Sub MakeClosedAdjusted(ByVal u As UInt32, Optional ByVal for_parallel As Boolean = False, Optional ByVal for_make_orphand As Boolean = False)
+        Sub MakeCloseOpenSwitchForParallelSwitches()
+        Sub MakeCloseOpenSwitchForParrallelCouplingSections(parallelList As List(Of ElectricalOMCommon.supply))
+        Sub RemoveDeviceAt(ByVal index As Integer, ByVal lindex As UInt32)
+        Sub RemoveExternalDeviceAt(ByVal index As Integer, ByVal lindex As UInt32)
+        ReadOnly Property Supplies As Groups.BasicContainer(Of CircuitOM)
+        ReadOnly Property Switchboards As Groups.BasicContainer(Of CircuitOM)
 
 #End Region
 

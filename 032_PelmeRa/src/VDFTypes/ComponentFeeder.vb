@@ -328,7 +328,7 @@ Namespace VDFTypes
         ''' them has to reach the same four places.
         ''' </summary>
         Public _dyn_alt As Boolean
-        Public Property dyn_alt() As Boolean
+        Public Property dyn_alt() As Boolean Implements Primitives.Component.dyn_alt
             Get
                 Return _dyn_alt
             End Get
@@ -338,7 +338,7 @@ Namespace VDFTypes
         End Property
 
         Public _rel_alt As Boolean
-        Public Property rel_alt() As Boolean
+        Public Property rel_alt() As Boolean Implements Primitives.Component.rel_alt
             Get
                 Return _rel_alt
             End Get

@@ -262,7 +262,7 @@ Namespace VDFTypes
             i._restore(index, FeederSide.One)
         End Sub
 
-        Public Sub _page(db As ElectricalOMCommon.DistributionBoard, container_index As UInteger, index As UInteger, incomer As Conductor, description As String)
+        Public Sub _page(db As ElectricalOMCommon.db, container_index As UInteger, index As UInteger, incomer As Conductor, description As String)
             Dim i = CType(_components(container_index), DeviceManager)
             i._page(db, index, incomer, description, FeederSide.One)
         End Sub

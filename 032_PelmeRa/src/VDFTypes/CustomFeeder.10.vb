@@ -11,7 +11,7 @@ Namespace VDFTypes
 Partial Public Class CustomFeeder
 	Inherits CustomSymbol
 
-    Public Overridable Sub _label_ways_alternating(Optional side As FeederSide = FeederSide.One)
+    Public Overridable Sub _label_ways_alternating(Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._label_ways_alternating
         If _presentation_mode Then Exit Sub
 
         _check_undo()
@@ -287,7 +287,7 @@ Partial Public Class CustomFeeder
 	''' <summary>
 	''' Set ways text
 	''' </summary>
-	Public Overridable Sub _label_ways(Optional side As FeederSide = FeederSide.One)
+	Public Overridable Sub _label_ways(Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._label_ways
 		If _presentation_mode Then Exit Sub
 		
 		' Labelling needs a distribution board node. Without one, the labels are left as they are.
@@ -403,7 +403,7 @@ Partial Public Class CustomFeeder
     ''' <summary>
     ''' Draw ways
     ''' </summary>
-    Public Overridable Sub _draw_ways(Optional ByVal side As FeederSide = FeederSide.One)
+    Public Overridable Sub _draw_ways(Optional ByVal side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._draw_ways
         _check_undo()
 
         ' Handlers come off before the old figures are removed. They go back on only after the new
@@ -467,7 +467,7 @@ Partial Public Class CustomFeeder
 		_external_devices._connections(CInt(index)) = New gPoint(_devices._connections(CInt(index)))
 		_external_devices._reposition(CType(index, UInt16))
 	End Sub
-    Public Overridable Sub _reset_connections(Optional ByVal side As FeederSide = FeederSide.One)
+    Public Overridable Sub _reset_connections(Optional ByVal side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._reset_connections
         _check_undo()
 
         _reset_connections(CType(Layouts.Algo._bottom, Layouts.Algo.Relative), CType(Layouts.Algo._horizontal,
@@ -478,21 +478,21 @@ Partial Public Class CustomFeeder
         _check_undo()
         _reset_connections(FeederSide.One)
     End Sub
-    Public Overridable Sub _reset_connections(ByVal index As UInteger, Optional ByVal side As FeederSide = FeederSide.One)
+    Public Overridable Sub _reset_connections(ByVal index As UInteger, Optional ByVal side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._reset_connections
         _check_undo()
 		
         _reset_connections(CType(Layouts.Algo._bottom, Layouts.Algo.Relative), CType(Layouts.Algo._horizontal, Layouts.Algo.Cumulative), index, _ways, _devices, _external_devices)
 		
 		Me.Update()
     End Sub
-    Public Overridable Sub _reset_connections_suppress_event(ByVal index As UInteger, Optional ByVal side As FeederSide = FeederSide.One)
+    Public Overridable Sub _reset_connections_suppress_event(ByVal index As UInteger, Optional ByVal side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._reset_connections_suppress_event
         _check_undo()
 
         _reset_connections(CType(Layouts.Algo._bottom, Layouts.Algo.Relative), CType(Layouts.Algo._horizontal, Layouts.Algo.Cumulative), index, _ways, _devices, _external_devices, True)
 		
 		Me.Update()
     End Sub
-    Public Overridable Sub _reset_connections_external_devices(ByVal index As UInteger, Optional ByVal side As FeederSide = FeederSide.One)
+    Public Overridable Sub _reset_connections_external_devices(ByVal index As UInteger, Optional ByVal side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._reset_connections_external_devices
         _check_undo()
 
         _reset_connections_external_devices(index, _devices, _external_devices)
@@ -508,7 +508,7 @@ Partial Public Class CustomFeeder
             _conductor_extensions._reposition(CType(index, UInt16))
         End If
     End Sub
-    Public Overridable Sub _extension_connection(ByVal midx As UInt16, ByVal gp As gPoint, Optional ByVal side As FeederSide = FeederSide.One)
+    Public Overridable Sub _extension_connection(ByVal midx As UInt16, ByVal gp As gPoint, Optional ByVal side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._extension_connection
         _check_undo()
 
         ' An out-of-range slot falls back to slot 0 and overwrites the first extension connection.
@@ -516,7 +516,7 @@ Partial Public Class CustomFeeder
 		_conductor_extensions._connections(CInt(midx)) = gp
 
 	End Sub
-	Public Overridable Sub _external_device_connection(ByVal midx As UInt16, ByVal gp As gPoint, Optional ByVal side As FeederSide = FeederSide.One)
+	Public Overridable Sub _external_device_connection(ByVal midx As UInt16, ByVal gp As gPoint, Optional ByVal side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._external_device_connection
 		_check_undo()
 
 		' An out-of-range slot falls back to slot 0 and overwrites the first external device

@@ -141,7 +141,7 @@ Namespace VDFTypes
 			_make_inserts_same_scale(_insert, _other_feeder._insert)
 		End Sub
 
-		Public Overrides WriteOnly Property Displacement As Object
+		Public Overrides WriteOnly Property Displacement As Object Implements Primitives.DeviceManager.Displacement
 			Set(value As Object)
 				' The ECS matrix is recorded for undo before the base class moves the symbol.
 				_check_undo_ecs_matrix()
@@ -502,14 +502,14 @@ Namespace VDFTypes
 			_external_devices = _default_devices(_number_ways, FeederSide.One)
 		End Sub
 
-		Public Sub _initialize_devices()
+		Public Sub _initialize_devices() Implements Primitives.DeviceManager._initialize_devices
 			_check_undo()
 			' The collections are created before handlers are connected to them.
 			_devices_collections()
 			_connect_handlers()
 		End Sub
 
-		Public Overridable Sub _layout_dependents_feeder_having_init()
+		Public Overridable Sub _layout_dependents_feeder_having_init() Implements Primitives.DeviceManager._layout_dependents_feeder_having_init
 			_check_undo()
 			_draw_ways(FeederSide.One)
 			' Events from _devices are suppressed while connections are reset.
@@ -518,7 +518,7 @@ Namespace VDFTypes
 			_devices._suppress_event = False
 		End Sub
 
-		Public Overridable Sub _layout_dependents_feeder()
+		Public Overridable Sub _layout_dependents_feeder() Implements Primitives.DeviceManager._layout_dependents_feeder
 			_check_undo()
 			_draw_ways(FeederSide.One)
 			_devices._suppress_event = True
@@ -530,7 +530,7 @@ Namespace VDFTypes
 		''' The order matters. Conductor extensions copy the devices' reset connections, and
 		''' external devices are then placed from the extensions' connections.
 		''' </summary>
-		Public Overridable Sub _apply_orientation()
+		Public Overridable Sub _apply_orientation() Implements Primitives.DeviceManager._apply_orientation
 			_check_undo()
 			_draw_ways(FeederSide.One)
 			_layout_dependents_devices(FeederSide.One)
@@ -599,7 +599,7 @@ Namespace VDFTypes
 			Next
 		End Sub
 
-		Public Overridable Sub _reposition_conductor_extensions(_index As UInt16, side As FeederSide)
+		Public Overridable Sub _reposition_conductor_extensions(_index As UInt16, side As FeederSide) Implements Primitives.DeviceManager._reposition_conductor_extensions
 			_check_undo()
 			_conductor_extensions._reposition(_index)
 		End Sub

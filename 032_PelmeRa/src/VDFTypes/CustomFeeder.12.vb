@@ -16,17 +16,17 @@ Namespace VDFTypes
     Partial Public Class CustomFeeder
         Inherits CustomSymbol
 
-        Public Overridable Sub _layout_dependents_figure(_r As Algo.Relative)
+        Public Overridable Sub _layout_dependents_figure(_r As Algo.Relative) Implements Primitives.DeviceManager._layout_dependents_figure
             _check_undo()
             MyBase._layout_dependents_figure(_r)
         End Sub
 
-        Public Overridable Sub _layout_dependents_figure(figure As CustomFigure, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _layout_dependents_figure(figure As CustomFigure, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._layout_dependents_figure
             _check_undo()
             figure._layout_dependents_figure(_orientation)
         End Sub
 
-        Public Sub _set_kind(kind As String)
+        Public Sub _set_kind(kind As String) Implements Primitives.DeviceManager._set_kind
             _check_undo()
             MyBase.SetKind(kind)
         End Sub
@@ -44,7 +44,7 @@ Namespace VDFTypes
         ''' Devices, conductor extensions and external devices are all laid out relative to the
         ''' bottom. Entries that are not CustomFigure are skipped.
         ''' </summary>
-        Public Overridable Sub _layout_dependents_devices(Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _layout_dependents_devices(Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._layout_dependents_devices
             _check_undo()
             Dim f As CustomFigure
             Dim br = Algo._bottom
@@ -75,7 +75,7 @@ Namespace VDFTypes
             Next
         End Sub
 
-        Public Overridable Sub _layout_dependents_devices(idx As UInteger, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _layout_dependents_devices(idx As UInteger, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._layout_dependents_devices
             _check_undo()
             Dim f As CustomFigure
             Dim l = _devices(idx)
@@ -88,7 +88,7 @@ Namespace VDFTypes
             Next
         End Sub
 
-        Public Overridable Sub _layout_dependents_conductor_extensions(Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _layout_dependents_conductor_extensions(Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._layout_dependents_conductor_extensions
             _check_undo()
             Dim f As CustomFigure
             Dim br = Algo._bottom
@@ -104,7 +104,7 @@ Namespace VDFTypes
 
         End Sub
 
-        Public Overridable Sub _layout_dependents_conductor_extensions(idx As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _layout_dependents_conductor_extensions(idx As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._layout_dependents_conductor_extensions
             _check_undo()
             Dim f As CustomFigure
             Dim l = _conductor_extensions(idx)
@@ -147,7 +147,7 @@ Namespace VDFTypes
             RaiseEvent repositioned(who, Me, idx, side)
         End Sub
 
-        Public Sub _do_update()
+        Public Sub _do_update() Implements Primitives.DeviceManager._do_update
             _update()
         End Sub
 
@@ -260,7 +260,7 @@ Namespace VDFTypes
 
         End Sub
 
-        Public Overridable Sub _hide_conductor_on_separate_page(_index As Integer, Optional _side As FeederSide = FeederSide.One)
+        Public Overridable Sub _hide_conductor_on_separate_page(_index As Integer, Optional _side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._hide_conductor_on_separate_page
             _check_undo()
             _hide_conductor_on_separate_page_internal(_external_devices(_index), _index, _side)
 
@@ -298,7 +298,7 @@ Namespace VDFTypes
 
         End Sub
 
-        Public Overridable Sub _show_conductor_on_separate_page(db As ElectricalOMCommon.element, _index As Integer, Optional _side As FeederSide = FeederSide.One)
+        Public Overridable Sub _show_conductor_on_separate_page(db As ElectricalOMCommon.element, _index As Integer, Optional _side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._show_conductor_on_separate_page
             _check_undo()
             _show_conductor_on_separate_page_internal(_external_devices(_index), db, _index, _side)
         End Sub

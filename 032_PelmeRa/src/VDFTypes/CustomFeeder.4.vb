@@ -6,7 +6,6 @@ Partial Public Class CustomFeeder
     Implements Primitives.DeviceManager
 
     Private Const _arc_flash_label_gap As Double = 0.3
-    Public _way_height As Double = 0.75
     Public _forced_visible_external_devices As New Wintellect.PowerCollections.OrderedSet(Of UInteger)
     Private Const _standard_max_single_source_label_extent As Double = 11
     Private Const _standard_max_single_source_label_extent_single_ph As Double = 17
@@ -195,7 +194,7 @@ Partial Public Class CustomFeeder
     ''' for empty defaults, measured, then restored. The second Update rebuilds the geometry from
     ''' the restored members.
     ''' </summary>
-    Public Overridable ReadOnly Property _Off_Box As Box
+    Public Overridable ReadOnly Property _Off_Box As Box Implements Primitives.DeviceManager._Off_Box
         Get
             Dim _contact_backup = _contact
             Dim _devices_backup = _devices
@@ -424,7 +423,7 @@ Partial Public Class CustomFeeder
         Return New Box(_box)
     End Function
 
-    Public Overrides ReadOnly Property BoundingBox As Box
+    Public Overrides ReadOnly Property BoundingBox As Box Implements Primitives.DeviceManager.BoundingBox
         Get
             Return MyBase.BoundingBox
         End Get
@@ -438,7 +437,7 @@ Partial Public Class CustomFeeder
         End If
     End Function
 
-    Public Overridable ReadOnly Property _Box As Box
+    Public Overridable ReadOnly Property _Box As Box Implements Primitives.DeviceManager._Box
         Get
             If _my_box Is Nothing Then
                 ' Returns a copy, so callers cannot alter the cached box.
@@ -577,7 +576,7 @@ Partial Public Class CustomFeeder
         Next
     End Sub
 
-    Public Overrides Function _bounding_box() As Box
+    Public Overrides Function _bounding_box() As Box Implements Primitives.DeviceManager._bounding_box
         Dim _b As New Box(_insert.Block.BoundingBox)
         Dim _matrix As New Matrix(_insert.ECSMatrix)
         _b.TransformBy(_matrix)

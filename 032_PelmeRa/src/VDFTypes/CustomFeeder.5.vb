@@ -60,14 +60,14 @@ Partial Public Class CustomFeeder
         End If
     End Sub
 
-    Public Overrides Sub _draw_grips()
+    Public Overrides Sub _draw_grips() Implements Primitives.DeviceManager._draw_grips
         MyBase.DrawGrips()
 
     End Sub
 #End Region
 
 #Region "terminal"
-    Public Function _terminal() As MiviTro.Geometry.gPoint
+    Public Function _terminal() As MiviTro.Geometry.gPoint Implements Primitives.DeviceManager._terminal
 
         ' Unlike _reterminal, this takes an undo record before reading.
         _check_undo()
@@ -75,7 +75,7 @@ Partial Public Class CustomFeeder
 
     End Function
 
-    Public Function _reterminal() As MiviTro.Geometry.gPoint
+    Public Function _reterminal() As MiviTro.Geometry.gPoint Implements Primitives.DeviceManager._reterminal
 
         Return MyBase._reterminal
 
@@ -92,7 +92,7 @@ Partial Public Class CustomFeeder
     ''' <summary>
     ''' Every side reports the same count.
     ''' </summary>
-    Public Overridable Function _number_of_ways(Optional side As FeederSide = FeederSide.One) As UInt32
+    Public Overridable Function _number_of_ways(Optional side As FeederSide = FeederSide.One) As UInt32 Implements Primitives.DeviceManager._number_of_ways
         Return Me._number_ways
     End Function
 #End Region

@@ -749,7 +749,7 @@ Namespace VDFTypes
             End Set
         End Property
 
-        Public Overridable Function Way(u As UInt16, Optional side As FeederSide = FeederSide.One) As gPoint
+        Public Overridable Function Way(u As UInt16, Optional side As FeederSide = FeederSide.One) As gPoint Implements Primitives.DeviceManager.Way
 
             ' An index past the end gives a zero point instead of an exception. This includes an
             ' empty connection array, where Length - 1 is -1.
@@ -788,7 +788,7 @@ Namespace VDFTypes
         End Function
 
 
-        Public Overridable Property Max(Optional side As FeederSide = FeederSide.One) As gPoint
+        Public Overridable Property Max(Optional side As FeederSide = FeederSide.One) As gPoint Implements Primitives.DeviceManager.Max
             Get
                 Return _max
             End Get
@@ -799,7 +799,7 @@ Namespace VDFTypes
             End Set
         End Property
 
-        Public Overridable Sub _reposition_external_devices(u As Integer, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _reposition_external_devices(u As Integer, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._reposition_external_devices
 
             _check_undo()
 
@@ -814,7 +814,7 @@ Namespace VDFTypes
 
         End Sub
 
-        Public Overridable Function Connection(u As UInt16, Optional side As FeederSide = FeederSide.One) As gPoint
+        Public Overridable Function Connection(u As UInt16, Optional side As FeederSide = FeederSide.One) As gPoint Implements Primitives.DeviceManager.Connection
 
             ' Range is checked against _count, and the connection is copied into a new point.
             If _conductor_extensions._count > u Then
@@ -829,7 +829,7 @@ Namespace VDFTypes
 
         End Function
 
-        Public Overridable Function ConnectionInternal(u As UInt16, Optional side As FeederSide = FeederSide.One) As gPoint
+        Public Overridable Function ConnectionInternal(u As UInt16, Optional side As FeederSide = FeederSide.One) As gPoint Implements Primitives.DeviceManager.ConnectionInternal
 
             If _devices._count > u Then
 
@@ -1038,7 +1038,7 @@ Namespace VDFTypes
         End Sub
 
 
-        Public Sub _set_final_circuit_standard_breadth(x As Double)
+        Public Sub _set_final_circuit_standard_breadth(x As Double) Implements Primitives.DeviceManager._set_final_circuit_standard_breadth
 
             _check_undo()
             _final_circuit_standard_breadth = x
@@ -1046,7 +1046,7 @@ Namespace VDFTypes
         End Sub
 
 
-        Public Sub _set_way_width(x As Double)
+        Public Sub _set_way_width(x As Double) Implements Primitives.DeviceManager._set_way_width
 
             _check_undo()
             _way_width = x
@@ -1054,10 +1054,10 @@ Namespace VDFTypes
         End Sub
 
 
-        Public Overrides Sub _remove_grips()
+        Public Overrides Sub _remove_grips() Implements Primitives.DeviceManager._remove_grips
         End Sub
 
-        Public Function _mirror() As Type
+        Public Function _mirror() As Type Implements Primitives.DeviceManager._mirror
 
             Return Layouts.Algo._mirror(_orientation).GetType
 

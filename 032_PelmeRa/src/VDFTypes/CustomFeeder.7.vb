@@ -402,7 +402,7 @@ Namespace VDFTypes
             _installation(_l, device, index, False, side)
         End Sub
 
-        Public Overridable Sub install_device(device As Device, index As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_device(device As Device, index As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_device
             _check_undo()
             install_device_internal(_devices, device, index, side)
         End Sub
@@ -417,7 +417,7 @@ Namespace VDFTypes
         End Sub
 
 
-        Public Overridable Sub install_device_at(device As Device, index As UInt16, lindex As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_device_at(device As Device, index As UInt16, lindex As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_device_at
             _check_undo()
             install_device_at_internal(_devices, device, index, lindex, side)
         End Sub
@@ -446,12 +446,12 @@ Namespace VDFTypes
         End Sub
 
 
-        Public Overridable Sub install_external_device(device As Device, index As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_external_device(device As Device, index As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_external_device
             _check_undo()
             install_external_device_internal(_external_devices, device, index, side)
         End Sub
 
-        Public Overridable Sub install_external_device_at(device As Device, index As UInt16, lindex As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_external_device_at(device As Device, index As UInt16, lindex As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_external_device_at
             _check_undo()
             install_external_device_at_internal(_external_devices, device, index, lindex, side)
         End Sub
@@ -463,7 +463,7 @@ Namespace VDFTypes
             _install_device(_l, device, index, side)
         End Sub
 
-        Public Overridable Sub install_external_device_no_padding(device As Device, index As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_external_device_no_padding(device As Device, index As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_external_device_no_padding
             _check_undo()
             install_external_device_no_padding_internal(_external_devices, device, index, side)
         End Sub
@@ -474,7 +474,7 @@ Namespace VDFTypes
             _install_device_at(_l, device, index, lindex, side)
         End Sub
 
-        Public Overridable Sub install_external_device_at_no_padding(device As Device, index As UInt16, lindex As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_external_device_at_no_padding(device As Device, index As UInt16, lindex As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_external_device_at_no_padding
             _check_undo()
             install_external_device_at_no_padding_internal(_external_devices, device, index, lindex, side)
         End Sub
@@ -532,12 +532,12 @@ Namespace VDFTypes
             End If
         End Function
 
-        Public Overridable Sub remove_device_at(index As UInt16, lindex As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub remove_device_at(index As UInt16, lindex As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.remove_device_at
             _check_undo()
             remove_device_at_internal(_devices, index, lindex, side)
         End Sub
 
-        Public Overridable Sub remove_external_device_at(index As UInt16, lindex As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub remove_external_device_at(index As UInt16, lindex As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.remove_external_device_at
             _check_undo()
             remove_device_at_internal(_external_devices, index, lindex, side)
         End Sub
@@ -551,12 +551,12 @@ Namespace VDFTypes
             _device._raise_needs_preparation()
         End Sub
 
-        Public Overridable Sub _change_device_label_orientation_at(_module As UInt32, _lindex As UInt32, Optional _side As FeederSide = FeederSide.One)
+        Public Overridable Sub _change_device_label_orientation_at(_module As UInt32, _lindex As UInt32, Optional _side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._change_device_label_orientation_at
             _check_undo()
             _change_device_label_orientation_internal(_devices, _module, _lindex)
         End Sub
 
-        Public Overridable Sub _change_external_device_label_orientation_at(_module As UInt32, _lindex As UInt32, Optional _side As FeederSide = FeederSide.One)
+        Public Overridable Sub _change_external_device_label_orientation_at(_module As UInt32, _lindex As UInt32, Optional _side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._change_external_device_label_orientation_at
             _check_undo()
             _change_device_label_orientation_internal(_external_devices, _module, _lindex)
         End Sub

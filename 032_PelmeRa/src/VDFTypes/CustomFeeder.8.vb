@@ -14,7 +14,7 @@ Namespace VDFTypes
         ''' Any CPD already on this way is removed first, so a way carries at most one. The position
         ''' argument is evaluated after that removal.
         ''' </summary>
-        Public Overridable Sub install_cpd(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_cpd(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_cpd
             ' Each entry point records undo state before changing anything, and the nested calls
             ' record it again.
             _check_undo()
@@ -22,13 +22,13 @@ Namespace VDFTypes
             install_external_device_at(device, index, _position_cpd(index, side), side)
         End Sub
 
-        Public Overridable Sub install_rcd(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_rcd(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_rcd
             _check_undo()
             _remove_rcd(index, Nothing, side, Nothing)
             install_external_device_at(device, index, _position_rcd(index, side), side)
         End Sub
 
-        Public Overridable Sub install_gemcreader(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_gemcreader(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_gemcreader
             _check_undo()
             _remove_gemcreader(index, Nothing, side, Nothing)
             install_external_device_at(device, index, _position_gemcreader(index, side), side)
@@ -344,7 +344,7 @@ Namespace VDFTypes
         ''' Only position 0 of the external list is examined. If the first device is not a Bridge,
         ''' nothing is removed.
         ''' </summary>
-        Public Overridable Sub _remove_bridge(index As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _remove_bridge(index As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._remove_bridge
             _check_undo()
             Dim _bridge As Device = _external_devices._devices(index)(0)
             If TypeOf _bridge Is Bridge Then
@@ -468,7 +468,7 @@ Namespace VDFTypes
             End If
         End Sub
 
-        Public Overridable Sub _remove_all_devices(index As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _remove_all_devices(index As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._remove_all_devices
             _check_undo()
             _remove_all_devices_internal(index, True, side)
         End Sub
@@ -477,7 +477,7 @@ Namespace VDFTypes
         ''' Clears the internal devices and conductor extensions of the way. The external device
         ''' list itself is kept; only its store and flag are cleared.
         ''' </summary>
-        Public Overridable Sub _remove_all_internal_devices(index As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _remove_all_internal_devices(index As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._remove_all_internal_devices
             _check_undo()
             For Each _device As Device In _devices._devices(index)
                 _unhook_handlers(_device)
@@ -497,17 +497,17 @@ Namespace VDFTypes
             Update()
         End Sub
 
-        Public Overridable Sub install_conductor_extension(device As BaseShape, index As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_conductor_extension(device As BaseShape, index As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_conductor_extension
             _check_undo()
             _conductor_extensions._install_device(device, index)
         End Sub
 
-        Public Overridable Sub install_conductor_extension_at(device As BaseShape, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub install_conductor_extension_at(device As BaseShape, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.install_conductor_extension_at
             _check_undo()
             _conductor_extensions._install_device_at(device, index, lindex)
         End Sub
 
-        Public Overridable Sub remove_conductor_extension_at(index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub remove_conductor_extension_at(index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager.remove_conductor_extension_at
             _check_undo()
             _conductor_extensions._remove_device_at(index, lindex)
         End Sub
@@ -517,7 +517,7 @@ Namespace VDFTypes
         ''' shifts the rest forward. With 3 extensions, position 0 is removed three times. A way
         ''' beyond the array length is left untouched.
         ''' </summary>
-        Public Overridable Sub _remove_conductor_extensions(index As UShort, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _remove_conductor_extensions(index As UShort, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._remove_conductor_extensions
             _check_undo()
             If _conductor_extensions._devices.Length > index Then
                 For i As Integer = 0 To _conductor_extensions._devices(index).Count - 1

@@ -135,7 +135,7 @@ Namespace VDFTypes
             Next
         End Sub
 
-        Public Sub _layout_dependents(circuit As CircuitOM)
+        Public Sub _layout_dependents(circuit As CircuitOM) Implements Primitives.DeviceManager._layout_dependents
             Dim algo = _bottom
             ' LayoutOM circuits get only the receiver layout; all others also get the figure
             ' layout.
@@ -288,7 +288,7 @@ Namespace VDFTypes
         ''' the board's label and a padding device go in first. The placeholder is always installed
         ''' last, so it ends the way.
         ''' </summary>
-        Public Overridable Sub _page(db As element, index As UInt16, incomer As Conductor, description As String, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _page(db As element, index As UInt16, incomer As Conductor, description As String, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._page
             _check_undo()
             Dim _incomer As Conductor = _default_incomer(db)
             Dim _placeholder_symbol = "db_placeholder_arrow"
@@ -319,7 +319,7 @@ Namespace VDFTypes
             End If
         End Sub
 
-        Public Overridable Function _restore(index As UInt16, Optional side As FeederSide = FeederSide.One) As Boolean
+        Public Overridable Function _restore(index As UInt16, Optional side As FeederSide = FeederSide.One) As Boolean Implements Primitives.DeviceManager._restore
             _check_undo()
             Return _restore_external_devices(index, side)
         End Function
@@ -428,7 +428,7 @@ Namespace VDFTypes
 #End Region
 
 #Region "collapse expand style"
-        Public Overridable Sub _collapse(idx As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _collapse(idx As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._collapse
             _check_undo()
             Dim _s As Double = _ways.shapes(idx)._collapse_size
             ' The collapse size is used for both dimensions. Only external devices are collapsed
@@ -445,7 +445,7 @@ Namespace VDFTypes
             [Update]()
         End Sub
 
-        Public Overridable Function _expand_if_necessary(_index As UInt32, Optional side As FeederSide = FeederSide.One) As Boolean
+        Public Overridable Function _expand_if_necessary(_index As UInt32, Optional side As FeederSide = FeederSide.One) As Boolean Implements Primitives.DeviceManager._expand_if_necessary
             ' Expands only when the way is currently collapsed (its devices are in _store). It
             ' then opens that way and the next two.
             If _devices.Item(_index) Then
@@ -458,7 +458,7 @@ Namespace VDFTypes
                 Return False
             End If
         End Function
-        Public Overridable Sub _collapse_if_necessary(_index As UInt32, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _collapse_if_necessary(_index As UInt32, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._collapse_if_necessary
             _check_undo()
             _collapse(_index)
             _collapse(_index + 1)
@@ -466,7 +466,7 @@ Namespace VDFTypes
         End Sub
 
 
-        Public Overridable Sub _move_devices(_from_index As UInt32, _to_index As UInt32, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _move_devices(_from_index As UInt32, _to_index As UInt32, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._move_devices
             _check_undo()
             ' Source and target use the same list kind, stored or live, chosen by the source way's
             ' state. The source then gets a fresh empty list so the two ways never share one, and
@@ -490,7 +490,7 @@ Namespace VDFTypes
         End Sub
 
 
-        Public Overridable Sub _expand(idx As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overridable Sub _expand(idx As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._expand
             _check_undo()
             _external_devices._expand(idx)
             _devices._expand(idx)

@@ -53,8 +53,6 @@ Namespace VDFTypes
         Protected _minimum_extent As Double
 
         Public Const _hidden_way_height As Double = 0.001
-
-        Public _final_circuit_standard_breadth As Double
         Protected _ways_labels_offset As UInteger
 
         Protected _has_clear_ways As Boolean

@@ -625,7 +625,7 @@ Namespace VDFTypes
                 Next
             End If
         End Sub
-        Public Overridable Sub SetKind(kind As String)
+        Public Overridable Sub SetKind(kind As String) Implements Primitives.CustomFigure.SetKind
             _check_undo()
             _kind = kind
             _graphic_custom_figure()

@@ -586,7 +586,7 @@ Partial Public Class FeederPair
         _check_undo()
 
         Dim p As Boolean = False
-        If ref IsNot Nothing AndAlso TypeOf ref.TreeNode Is ElectricalOMCommon.DistributionBoard AndAlso CType(ref.TreeNode, ElectricalOMCommon.DistributionBoard).IsSplitPhase() Then
+        If ref IsNot Nothing AndAlso TypeOf ref.TreeNode Is ElectricalOMCommon.db AndAlso CType(ref.TreeNode, ElectricalOMCommon.db).IsSplitPhase() Then
 
             ' Split-phase boards relabel the ways through _label_ways and skip the per-way phase
             ' change below.
@@ -600,13 +600,13 @@ Partial Public Class FeederPair
 
                 p = CType(ref.TreeNode, ElectricalOMCommon.element).DC
                 'We calculate the inverter as dc we need to display also phase
-                If TypeOf ref.TreeNode Is ElectricalOMCommon.DistributionBoard Then
-                    p = CType(ref.TreeNode, ElectricalOMCommon.DistributionBoard)._TransformerInverter
+                If TypeOf ref.TreeNode Is ElectricalOMCommon.db Then
+                    p = CType(ref.TreeNode, ElectricalOMCommon.db)._TransformerInverter
                 End If
                 ' For phase-to-phase elements the phase text is replaced by PhPhString, except on
                 ' transformers.
                 If CType(ref.TreeNode, ElectricalOMCommon.element).IsPhPh() Then
-                    If Not CType(ref.TreeNode, ElectricalOMCommon.DistributionBoard).IsTransformer Then
+                    If Not CType(ref.TreeNode, ElectricalOMCommon.db).IsTransformer Then
                         _phase = CType(ref.TreeNode, ElectricalOMCommon.element).PhPhString()
                     End If
                 End If

@@ -16,20 +16,12 @@ Namespace VDFTypes
         Implements IEnumerable(Of gPoint), ISerializable
         'side two
         Protected _max_b As gPoint
-
-        Protected WithEvents _ways_b As Collection
         Protected _number_ways_b As UInt32
 
 
         Public _pages_ways As Object 'sto devices_ways dumping
 
         Protected _alternating As Boolean
-
-        Public WithEvents _devices_b As LayoutDependentArrangement
-
-        Public WithEvents _conductor_extensions_b As LayoutDependentArrangement
-
-        Public WithEvents _external_devices_b As LayoutDependentArrangement
 
         Protected _extensions_b() As DeviceManager
 

@@ -188,7 +188,7 @@ Namespace VDFTypes
         ''' <summary>
         ''' side is not used; the box is the same for both sides.
         ''' </summary>
-        Public Overridable ReadOnly Property _BigBoxQ(Optional side As FeederSide = FeederSide.One) As Box
+        Public Overridable ReadOnly Property _BigBoxQ(Optional side As FeederSide = FeederSide.One) As Box Implements Primitives.MixedComponent._BigBoxQ
             Get
                 Return _BigBoxInternal()
             End Get
@@ -270,7 +270,7 @@ Namespace VDFTypes
             End Set
         End Property
 
-        Public Overrides Sub _remove_grips()
+        Public Overrides Sub _remove_grips() Implements Primitives.DeviceManager._remove_grips
         End Sub
 
         ''' <summary>
@@ -298,7 +298,7 @@ Namespace VDFTypes
         ''' inverse of the device's ECS, then turned to this feeder's orientation. The device's
         ''' group must be a LayoutOM.
         ''' </summary>
-        Public Overridable Sub _make_same_ecs(_feeder As BaseShape, Optional side As FeederSide = FeederSide.One) Implements MixedComponent._make_same_ecs
+        Public Overridable Sub _make_same_ecs(_feeder As BaseShape, Optional side As FeederSide = FeederSide.One) Implements MixedComponent._make_same_ecs, Primitives.MixedComponent._make_same_ecs
             Dim _inverse As Matrix = _feeder.ECSMatrix.GetInvertion
 
             ' Cloned so that clearing the offset does not change this feeder's own matrix.
@@ -367,7 +367,7 @@ Namespace VDFTypes
         ''' group and this feeder has a group. It moves the device's circuit so its connection point
         ''' lands on way u, then records a cable from the way to the device's entry point.
         ''' </summary>
-        Public Overridable Sub _place_extension(_feeder As BaseShape, u As UInt32, Optional side As FeederSide = FeederSide.One) Implements MixedComponent._place_extension
+        Public Overridable Sub _place_extension(_feeder As BaseShape, u As UInt32, Optional side As FeederSide = FeederSide.One) Implements MixedComponent._place_extension, Primitives.MixedComponent._place_extension
 
             Call _check_undo()
 
@@ -447,7 +447,7 @@ Namespace VDFTypes
         End Sub
 
 
-        Public Sub _layout_(container_index As UInt32, elements As WaysContainer(Of CircuitOM), pX As Double, pY As Double) Implements MixedComponent._layout_
+        Public Sub _layout_(container_index As UInt32, elements As WaysContainer(Of CircuitOM), pX As Double, pY As Double) Implements MixedComponent._layout_, Primitives.MixedComponent._layout_
             Call _check_undo()
 
             Dim vBox As Box = _BigBox
@@ -1115,7 +1115,7 @@ Namespace VDFTypes
             _preparations()
         End Sub
 
-        Public Overrides Sub _draw_ways(Optional side As FeederSide = FeederSide.One)
+        Public Overrides Sub _draw_ways(Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._draw_ways
             Call _check_undo()
             Call Me._draw_ways_internal(side)
         End Sub
@@ -1138,13 +1138,13 @@ Namespace VDFTypes
         ''' <summary>
         ''' The base collapse runs first, then the cable moves to its collapsed slot.
         ''' </summary>
-        Public Overrides Sub _collapse(idx As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overrides Sub _collapse(idx As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._collapse
             Call _check_undo()
             MyBase._collapse(idx, side)
             Call _collapse_extensions_internal(idx, side)
         End Sub
 
-        Public Overrides Sub _expand(idx As UInt16, Optional side As FeederSide = FeederSide.One)
+        Public Overrides Sub _expand(idx As UInt16, Optional side As FeederSide = FeederSide.One) Implements Primitives.DeviceManager._expand
             Call _check_undo()
             MyBase._expand(idx, side)
 

@@ -1,5 +1,5 @@
 Imports ElectricalOMCommon
-Imports ElectricalOMCommon.DistributionBoard
+Imports ElectricalOMCommon.db
 Imports PelmeRa.Layouts.Algo
 Imports PelmeRa.Layouts.ComponentDraw
 Imports PelmeRa.Primitives

@@ -1247,8 +1247,8 @@ Namespace VDFTypes
             Dim _label_from As String = ""
             If TypeOf _grp.TreeNode Is ElectricalOMCommon.supply Then
                 _label = CType(_grp.TreeNode, ElectricalOMCommon.supply).Description
-            ElseIf TypeOf _grp.TreeNode Is ElectricalOMCommon.DistributionBoard Then
-                Dim _db As ElectricalOMCommon.DistributionBoard = CType(_grp.TreeNode, ElectricalOMCommon.DistributionBoard)
+            ElseIf TypeOf _grp.TreeNode Is ElectricalOMCommon.db Then
+                Dim _db As ElectricalOMCommon.db = CType(_grp.TreeNode, ElectricalOMCommon.db)
                 ' Plan prefix is preferred and the plain description is used when the prefix is
                 ' Nothing or empty.
                 _label = CType(_grp.TreeNode, ElectricalOMCommon.element)._PlanPrefix  'e.g. "KP12.S2.-F5.1 0.6kW 15A 30mA"
