@@ -47,7 +47,7 @@ namespace RevitLinkOM
                         return e != null && ContainmentFillSession.IsContainment(e);
                     }).ToList();
                 scope.Kind = scope.Selected.Count > 0
-                    ? ScopeKind.Selected : ScopeKind.WholeDocument;
+                    ? ScopeKind.Selected : ScopeKind.Model;
                 ContainmentFillSession session = ContainmentFillSession.Load(
                     doc, scope.Containment(doc, uidoc.ActiveView));
 

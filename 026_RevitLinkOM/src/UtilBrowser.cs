@@ -368,7 +368,7 @@ public static void BuildSchemaObjects(Document doc)
     builder.SetSchemaName("ElectricalOMSchema"); // never show it to the user
 
     // create a field to store the ElectricalOM ID
-    FieldBuilder fieldBuilder;
+    Autodesk.Revit.DB.ExtensibleStorage.FieldBuilder fieldBuilder;
     fieldBuilder = builder.AddSimpleField("ElectricalOMID", typeof(string));
     fieldBuilder.SetDocumentation("A stored location value representing the ElectricalOM objsect ID.");
 
@@ -841,6 +841,25 @@ public static string getLevel(FamilyInstance f)
 
     public static void setWiringPath(ElectricalSystem system, double elevation, bool ring, List<XYZ> contaiment = null, List<XYZ> selections = null)
     {
+        List<XYZ> points = WiringPath(system, elevation, ring, contaiment, selections);
+
+        // SetCircuitPath needs at least two points, so a circuit whose panel was not found and
+        // which has no elements is left unchanged.
+        if (points.Count > 1)
+        {
+            system.SetCircuitPath(points);
+
+        }
+    }
+
+    /// <summary>
+    /// The wiring path setWiringPath gives a circuit, without setting it. The devices are visited
+    /// in the order given, else in the circuit's own order.
+    /// </summary>
+    public static List<XYZ> WiringPath(ElectricalSystem system, double elevation, bool ring, List<XYZ> contaiment = null, List<XYZ> selections = null, List<Element> order = null)
+    {
+        List<XYZ> points = new List<XYZ>();
+
         // Callers pass the elevation in metres; the factor converts it to Revit's internal feet
         // before it is used as a Z value. For example, 3 m becomes about 9.84 ft. The name says
         // inches, but the value is feet per metre.
@@ -848,7 +867,6 @@ public static string getLevel(FamilyInstance f)
 
         if (system != null)
         {
-            List<XYZ> points = new List<XYZ>();
             XYZ firstPoint = null;
 
             //find panel
@@ -932,7 +950,7 @@ public static string getLevel(FamilyInstance f)
                 //add elements
                 bool first = true;
 
-                foreach (Element el in system.Elements)
+                foreach (Element el in order ?? system.Elements.Cast<Element>())
                 {
                     XYZ p;
                     UtilBrowser.GetElementLocation(out p, el);
@@ -978,15 +996,9 @@ public static string getLevel(FamilyInstance f)
                 }
             }
 
-            // SetCircuitPath needs at least two points, so a circuit whose panel was not found and
-            // which has no elements is left unchanged.
-            if (points.Count > 1)
-            {
-                system.SetCircuitPath(points);
-
-            }
-
         }
+
+        return points;
     }
 
     #endregion
@@ -1595,7 +1607,7 @@ public static string getLevel(FamilyInstance f)
                             {
                                 try
                                 {
-                                    if (MagiCADUI.MagiCADOptions.getIfAllowedParamFromGuid(guid))
+                                    if (RevitLinkOM.MagiCADUI.MagiCADOptions.getIfAllowedParamFromGuid(guid))
                                     {
                                         Parameter par = panel.get_Parameter(new Guid(guid));
 
@@ -1658,7 +1670,7 @@ public static string getLevel(FamilyInstance f)
                     {
                         try
                         {
-                            if (MagiCADUI.MagiCADOptions.getIfAllowedParamFromGuid(guid))
+                            if (RevitLinkOM.MagiCADUI.MagiCADOptions.getIfAllowedParamFromGuid(guid))
                             {
                                 Parameter par = el.get_Parameter(new Guid(guid));
 

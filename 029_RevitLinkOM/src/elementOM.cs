@@ -4,7 +4,7 @@ using Autodesk.Revit.DB.Analysis;
 using Autodesk.Revit.DB.Electrical;
 using Autodesk.Revit.DB.Mechanical;
 using Autodesk.Revit.DB.Structure;
-using EOMRevitBrowser8;
+using EOMRevitBrowser;
 using RevitLinkOM.MagiCADUI;
 using System;
 using System.Collections;

@@ -7,7 +7,7 @@ using System.Text;
 using Autodesk.Revit.DB;
 using Autodesk.Revit.DB.Electrical;
 
-using static Util;
+using static UtilBrowser;
 using static RevitLinkOM.ContainmentFill.ContainmentItem;
 
 namespace RevitLinkOM.ContainmentFill
@@ -318,7 +318,7 @@ namespace RevitLinkOM.ContainmentFill
                 foreach (ElementId id in excluded) item.Excluded.Add(id);
 
                 if (added.Count + excluded.Count > 0 || settings.Length > 0)
-                    Trace(item.Label + ": kept circuits " + item.AllCircuits.Count + " (" + item.Added.Count + " added, "
+                    Trace(item.Label + ": kept circuits " + item.AllCircuits.Count() + " (" + item.Added.Count + " added, "
                           + item.Excluded.Count + " hidden), " + added.Count + " kept of which "
                           + item.SavedMissing + " no longer in the model, settings "
                           + (item.HasCompartments ? item.Compartments.Count + " compartment(s)" : "none"));

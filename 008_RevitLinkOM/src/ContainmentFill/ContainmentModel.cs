@@ -206,7 +206,7 @@ namespace RevitLinkOM.ContainmentFill
             {
                 // Standard rows use the tray layout as built; only packed methods and compartments
                 // are laid out here, and they are cached until ForgetLayout.
-                if (Method == FillMethod.StandardRows && !HasCompartments)
+                if (Method == FillMethod.Tray && !HasCompartments)
                 {
                     return TrayLayout;
                 }
@@ -248,6 +248,12 @@ namespace RevitLinkOM.ContainmentFill
             // A hand-added circuit that was already in storage when the run was loaded shows as
             // kept.
             return SavedAdded.Contains(c.System.Id) ? "Added, kept" : "Added";
+        }
+
+        /// <summary>The run as the log names it: its type, size and element id.</summary>
+        public string Label
+        {
+            get { return TypeName + " " + ModelledSize + " <" + (Element == null ? "" : Element.Id.ToString()) + ">"; }
         }
 
         /// <summary>The run's size: width × height, or its trade size and inner diameter.</summary>

@@ -571,14 +571,14 @@ namespace RevitLinkOM.ContainmentFill
                 Fact(s, "Compartments", item.CompartmentsText);
                 if (item.OtherCableCount > 0)
                     Fact(s, "Other services", item.OtherCableCount + " cables" +
-                         (item.Method == FillMethod.CableTray
+                         (item.Method == FillMethod.Tray
                           ? ", at most " + Mm(item.OtherFillPercent, "0.#") + "% of their compartment's cross-section" : ""));
             }
             Fact(s, "Circuits", item.CircuitCount + (left.Count > 0 ? " (" + left.Count + " left out)" : ""));
             Fact(s, "Cables", Num(item.CableCount));
             Fact(s, "Sum of cable Ø", Mm(item.SumDiameter, "0.#") + " mm");
             Fact(s, "Cable area", Mm(item.SumArea, "0") + " mm²");
-            Fact(s, "Fill", Mm(item.FillPercent, "0.#") + "%" + (item.Method == FillMethod.CableTray ? " of the width" : ""));
+            Fact(s, "Fill", Mm(item.FillPercent, "0.#") + "%" + (item.Method == FillMethod.Tray ? " of the width" : ""));
             Fact(s, "Required", item.Required);
             Fact(s, "Recommended", item.Recommended);
             Fact(s, "Cable weight", Mm(item.WeightPerMetre, "0.00") + " kg/m, " + Mm(item.WeightPerMetre * item.Length / 1000, "0.#") + " kg over its length");

@@ -529,7 +529,7 @@ namespace RevitLinkOM
                     {
                         if (MagiCADOptions.enableExternal[item][stage] == "True")
                         {
-                            if (item == MagiCADOptions.eom_mc_parameters.Board_W_L1_L2_L3)
+                            if (item == MagiCADOptions.eom_mc_parameters.Board_W)
                             {
                                 try
                                 {

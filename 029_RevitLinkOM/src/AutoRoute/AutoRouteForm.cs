@@ -139,7 +139,7 @@ namespace RevitLinkOM.AutoRoute
             views.CheckOnClick = true;
             views.Enabled = false;
             views.Margin = new Padding(12, 20, 12, 0);
-            foreach (View v in RoutableViews()) views.Items.Add(new ViewItem(v));
+            foreach (View v in ContainmentFill.ContainmentScope.Choices(doc)) views.Items.Add(new ViewItem(v));
 
             var how = new FlowLayoutPanel { FlowDirection = FlowDirection.TopDown, AutoSize = true, WrapContents = false,
                 Margin = new Padding(12, 0, 0, 0) };

@@ -782,7 +782,7 @@ namespace RevitLinkOM.ContainmentFill
                 var only = work[0];
                 only.Left = 0;
                 only.Right = item.Width;
-                only.HasContents = item.Status != FillStatus.Unsized;
+                only.HasContents = item.Status != FillStatus.Empty;
                 only.Status = item.Status;
                 only.FillPercent = item.FillPercent;
                 // NaN keeps the Needs cell empty, since the containment's requirement is shown at
@@ -816,7 +816,7 @@ namespace RevitLinkOM.ContainmentFill
             }
             filling = false;
             string status = ContainmentFillSession.StatusText(item.Status);
-            result.Text = item.Status == FillStatus.Unsized ? "Nothing in the tray yet."
+            result.Text = item.Status == FillStatus.Empty ? "Nothing in the tray yet."
                 : status + "  ·  needs " + item.Required + "  ·  recommended " + item.Recommended +
                   (item.Warnings.Length > 0 ? "\n" + item.Warnings : "");
             result.ForeColor = item.Status == FillStatus.Undersized ? Color.DarkRed

@@ -9,6 +9,7 @@ using Color = System.Drawing.Color;
 using ComboBox = System.Windows.Forms.ComboBox;
 using Form = System.Windows.Forms.Form;
 using TextBox = System.Windows.Forms.TextBox;
+using View = Autodesk.Revit.DB.View;
 
 namespace RevitLinkOM.ContainmentFill
 {
@@ -441,7 +442,9 @@ namespace RevitLinkOM.ContainmentFill
             items.Columns.Add(warnings);
             foreach (DataGridViewColumn column in items.Columns)
                 column.ReadOnly = column.Name != "Method";
-            items.SelectionChanged += delegate { if (!filling) FillCircuits(); };
+            // Mono's grid can report a selection while the form is still being built, before the
+            // circuits grid below has its columns; that first report has nothing to show.
+            items.SelectionChanged += delegate { if (!filling && circuits.Columns.Count > 0) FillCircuits(); };
             // A combo choice is committed as soon as it is made. This raises CellValueChanged at
             // once, instead of waiting until the cell is left.
             items.CurrentCellDirtyStateChanged += delegate

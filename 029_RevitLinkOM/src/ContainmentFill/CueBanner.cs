@@ -20,9 +20,17 @@ namespace RevitLinkOM.ContainmentFill
             // The message needs a window handle, so before one exists it is sent once the handle
             // is created.
             if (box.IsHandleCreated)
-                SendMessage(box.Handle, EM_SETCUEBANNER, IntPtr.Zero, text);
+                Send(box, text);
             else
-                box.HandleCreated += (s, e) => SendMessage(box.Handle, EM_SETCUEBANNER, IntPtr.Zero, text);
+                box.HandleCreated += (s, e) => Send(box, text);
+        }
+
+        private static void Send(TextBox box, string text)
+        {
+            // Only Windows' edit control has a cue banner; elsewhere the box just shows no hint.
+            try { SendMessage(box.Handle, EM_SETCUEBANNER, IntPtr.Zero, text); }
+            catch (EntryPointNotFoundException) { }
+            catch (DllNotFoundException) { }
         }
     }
 }

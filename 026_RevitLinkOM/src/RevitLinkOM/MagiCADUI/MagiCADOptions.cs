@@ -131,7 +131,7 @@ namespace RevitLinkOM.MagiCADUI
 		/// Loads the saved choices, merges them with the per-column defaults, and either fills the
 		/// dialog grid or, when options is null, fills enableExternal.
 		/// </summary>
-		public static void initMagiCadOptions(MagiCADOptions options)
+		public static void initMagiCadOptions(MagiCADOptions options = null)
 		{
 			if (Guids == null)
 			{
