@@ -792,6 +792,7 @@ Public Class ArcCalc
     Public Enum EnumBoxSizeIEEE2018
         ShallowEnclosure
         TypicalEnclosure
+        SmallEnclosure
     End Enum
     Public Enum EnumBoxSizeDC
         Panelboard
@@ -939,6 +940,7 @@ Public Class ArcCalc
         V600
         V2700
         V14300
+        Variable600
     End Enum
 
     Public Property EquipmentID As String

@@ -105,6 +105,7 @@ Imports ElectricalOMCommon.CertificateBase
     Public Enum MeansOfEarthing
         DistributorsFacility
         EarthingElectrode
+        Distributor = DistributorsFacility
     End Enum
     ''' <summary>
     ''' Values outside the enum, for example from a cast integer, give "Unknown" rather than

@@ -2,10 +2,8 @@ Imports MiviTro.Geometry
 Imports MiviTro.Professional.vdFigures
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
     ''' <summary>Named transparency choices shared by the whole-document label menu and every per-label menu: the alpha values and the English / Greek wording.</summary>
-    Private Shared ReadOnly LabelTransparencies As (Alpha As Integer, English As String, Greek As String)()
 
     Private Sub BuildLabelsMenu(font As Font)
         Dim english As Boolean = (lang = "_en")

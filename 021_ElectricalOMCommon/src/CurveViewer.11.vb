@@ -15,11 +15,9 @@ Imports MiviTro.Professional.vdObjects
 Imports MiviTro.Professional.vdPrimaries
 Imports MiviTro.Render
 Partial Public Class CurveViewer
-    Inherits UserControl
 
 #Region "Curve labels"
 
-    Private Const ManualLegendIndent As Double = 10.0
 
 #End Region
 

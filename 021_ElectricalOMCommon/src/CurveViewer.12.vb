@@ -7,7 +7,6 @@ Imports MiviTro.Professional.vdObjects
 Imports MiviTro.Render
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
     Private Function DeviceUnderMouse(ByVal e As MouseEventArgs, ByVal p As gPoint) _
         As CurveInstance
@@ -75,7 +74,7 @@ Partial Public Class CurveViewer
                         If l2 IsNot Nothing Then
                             l2.Shown = False
                             ' A hidden label must not stay selected.
-                            If m._selected Is l2 Then m._selected = Nothing
+                            If _mark_selected Is l2 Then _mark_selected = Nothing
                             MarksChanged()
                             ActiveDoc.Redraw(True)
                         End If
@@ -94,8 +93,7 @@ Partial Public Class CurveViewer
                                "Επαναφορά θέσης ετικέτας"), Nothing,
             Sub(ms As Object, ce As EventArgs)
                 If preLabel IsNot Nothing Then
-                    preLabel.X_shift = 0
-                    preLabel.Y_shift = 0
+                    preLabel.Placed = False
                     MarksChanged()
                     ActiveDoc.Redraw(True)
                 End If
@@ -163,7 +161,7 @@ Partial Public Class CurveViewer
         ' the cable also hides its proxy.
         If Not _line_polylines.TryGetValue(l, p) Then
             p = _twoPointPolyline(l.StartPoint, l.EndPoint, l.PenColor.SystemColor)
-            _line_polylines.AddOrUpdate(l, p)
+            _line_polylines.Remove(l) : _line_polylines.Add(l, p)
         End If
         p.visibility = l.visibility
         Return p
@@ -244,7 +242,7 @@ Partial Public Class CurveViewer
         Else
             If TxInrush IsNot Nothing Then
                 Dim pt = getCurvePointValues(TxInrush.InsertionPoint)
-                Dim b = TryCast(SelectedCircuit, board)
+                Dim b = TryCast(SelectedCircuit, db)
                 lst.Add((source_label, TxInrush.Label,
                              pt.x, pt.y,
                              If(b IsNot Nothing, BoardInrushMult(b), 0),
@@ -294,7 +292,7 @@ Partial Public Class CurveViewer
         ' subject object.
         If Not _line_polylines.TryGetValue(ip.subject, p) Then
             p = _twoPointPolyline(at, at, Color.DimGray)
-            _line_polylines.AddOrUpdate(ip.subject, p)
+            _line_polylines.Remove(ip.subject) : _line_polylines.Add(ip.subject, p)
         End If
         Return p
     End Function
@@ -522,8 +520,7 @@ Partial Public Class CurveViewer
             strip.Items.Add(If(ENG, "Reset label position",
                                "Επαναφορά θέσης ετικέτας"), Nothing,
             Sub(ms As Object, ce As EventArgs)
-                preLabel.X_shift = 0
-                preLabel.Y_shift = 0
+                preLabel.Placed = False
                 MarksChanged()
                 ActiveDoc.Redraw(True)
             End Sub)

@@ -6,7 +6,6 @@ Imports MiviTro.Professional.vdPrimaries
 Imports MiviTro.Render
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
     Private Shared Function MarkPoints(f As SelectivityFigure) As List(Of gPoint)
         Dim pts As New List(Of gPoint)

@@ -3,7 +3,6 @@ Imports MiviTro.Professional.Control
 Imports MiviTro.Professional.vdFigures
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
 #Region "Global settings"
 

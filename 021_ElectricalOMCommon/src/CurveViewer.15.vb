@@ -15,7 +15,6 @@ Imports System.ComponentModel
 
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
     Private Function DrawTxDamageCurve(c As TransformerDamageCurve, render As vdRender) As List(Of Double)
         Dim factors As New List(Of Double)
@@ -59,7 +58,7 @@ Partial Public Class CurveViewer
                 ' The table holds each entry only as long as its polyline lives. EndPoint is the
                 ' last converted point and feeds the hover's Imax line, and it is Nothing when the
                 ' curve has no points.
-                _txDamageLineInfo.AddOrUpdate(pl, New TxDamageLineInfo With {.Curve = c, .Factor = factor, .Mechanical = mechanical, .EndPoint = If(pts.Count > 0, pts(pts.Count - 1), Nothing)})
+                _txDamageLineInfo.Remove(pl) : _txDamageLineInfo.Add(pl, New TxDamageLineInfo With {.Curve = c, .Factor = factor, .Mechanical = mechanical, .EndPoint = If(pts.Count > 0, pts(pts.Count - 1), Nothing)})
             Next
             If c.IecCurrent > 0.0 Then
                 ' The IEC marker sits at t = 2 s, as in the hover text. Its current is IecCurrent
@@ -157,7 +156,6 @@ Partial Public Class CurveViewer
     End Sub
 
     Partial Public Class LegendShape : Inherits vdShape
-        Public _h, _w As Integer
         Private _Box As vdRect
         Public Property Box() As vdRect
             Get
@@ -198,7 +196,6 @@ Partial Public Class CurveViewer
             End Set
         End Property
 
-        Private _CurveInstance As CurveInstance
         Public ReadOnly Property CurveInstance() As CurveInstance
             Get
                 Return _CurveInstance
@@ -209,17 +206,9 @@ Partial Public Class CurveViewer
         Private Const LegendBoxMaxWidth As Double = 75.0
         Private Const LegendColumnHeightFactor As Double = 1.5
         Private _Extents As MiviTro.Geometry.Box
-        Private _ChainX As Double
-        Private _ChainTop As Double
-        Private _ChainBottom As Double
-        Private _BoxTop As Double
-        Private _BoxBottom As Double
         Private Const LegendBoxGap As Double = 1.0
         Private Const ParentLineAbove As Double = 1.5
         Private _Raise As Double
-        Private _ParentsTop As Double
-        Private _FirstParentBar As Double
-        Private _BarY As Double
         Private _SupplyBelow As Boolean
         Private Const ParentSpacing As Double = 3.0
 
@@ -288,7 +277,7 @@ Partial Public Class CurveViewer
             If IsNumeric(_CurveInstance.DeviceIn.RatingForReport(_CurveInstance.DeviceSettings)) Then
                 currentIn = CDbl(_CurveInstance.DeviceIn.RatingForReport(_CurveInstance.DeviceSettings))
             ElseIf _CurveInstance.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay AndAlso
-                    _CurveInstance.DeviceIn.DeviceFamelyParent.Digital Then
+                    _CurveInstance.DeviceIn.DeviceFamelyParent.DigitalRelay Then
                 bIsDigital = True
                 ds = "Ir: " & CStr(Math.Round(_CurveInstance.DeviceIn.getIr(_CurveInstance.DeviceSettings, False, False), 1)) & "A"
                 currentIn = Math.Round(_CurveInstance.DeviceIn.getIr(_CurveInstance.DeviceSettings, False, False), 1)
@@ -312,7 +301,6 @@ Partial Public Class CurveViewer
             Return sd.Description & vbNewLine & sd.Device & vbNewLine & ds
         End Function
 
-        Private _HeightEntities As MiviTro.Professional.vdCollections.vdEntities
         Public ReadOnly Property HeightEntities() As MiviTro.Professional.vdCollections.vdEntities
             Get
                 Return _HeightEntities

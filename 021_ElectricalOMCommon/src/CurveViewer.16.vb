@@ -9,7 +9,6 @@ Imports MiviTro.Professional.vdFigures
 Imports MiviTro.Professional.vdPrimaries
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
     Partial Public Class LegendShape
         Inherits vdShape
@@ -283,7 +282,7 @@ Partial Public Class CurveViewer
                         In1 = Math.Round(CurveInstance.DeviceIn.getIr(CurveInstance.DeviceSettings, False, False), 1)
                     End If
                     If TypeOf CurveInstance.Element Is supply Then
-                        Dim ss As Data.supply = CurveInstance.Element
+                        Dim ss As supply = CurveInstance.Element
                         If CurveInstance.DeviceInOrigin = CurveInstance.EnumDeviceInOrigin.HV Then
                             param &= " @" & CType(CurveInstance.Element, supply).PrimaryVoltage & "kV (" & Math.Round(CType(CurveInstance.Element, supply).HVDeviceRatingToLV(CurveInstance.DeviceIn, CurveInstance.DeviceSettings) * ss.UpstreamVoltageStepForSelectivity) & "A @" & If(CurveInstance.CurveViewer.SelectedCircuit IsNot Nothing, CurveInstance.CurveViewer.SelectedCircuit.getVoltsString(), ss.VoltageTextForSelectivity) & ")"
                         Else

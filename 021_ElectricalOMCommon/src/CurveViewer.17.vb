@@ -14,7 +14,6 @@ Imports MiviTro.Professional.vdObjects
 Imports MiviTro.Professional.vdPrimaries
 
 Partial Class [CurveViewer]
-    Inherits UserControl
 
     Partial Public Class LegendShape
         Inherits vdShape
@@ -173,12 +172,6 @@ Partial Class [CurveViewer]
         Public Property [DeviceIn]() As DeviceIn
         Public ReadOnly Property [DeviceSettings]() As List(Of DeviceIn.DeviceSettingContainer)
         Public ReadOnly Property Element() As Object
-        Public Enum EnumDeviceInOrigin
-            Main
-            Incomer
-            HV
-            RCDIncomer
-        End Enum
         Public ReadOnly Property [DeviceInOrigin]() As EnumDeviceInOrigin
         ''' <summary>
         ''' 1 means no voltage scaling of the curves.
@@ -313,7 +306,7 @@ Partial Class [CurveViewer]
             _CurveParallelSwitches = ns
             ' RCCB and RCD devices get no let-through, current-limiting or time-current band, only
             ' earth-fault outlines.
-            If Not (Me.DeviceIn.DeviceFamelyType = DeviceIn.EnumDeviceInType.RCCB Or Me.DeviceIn.DeviceFamelyType = DeviceIn.EnumDeviceInType.RCD) Then
+            If Not (Me.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.RCCB Or Me.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.RCD) Then
 
                 _LetThrough = GetPolyline(EnumCurveTypes.Letthrough, dc, p, False, VoltageStep, 1, False)
                 If _LetThrough IsNot Nothing Then
@@ -384,7 +377,7 @@ Partial Class [CurveViewer]
                 If element IsNot Nothing Then
                     If InitRCDAdjustable() Then Me.DrawRCDAdjustable()
                 End If
-            ElseIf Me.DeviceIn.MCCBEarthFault AndAlso Me.DeviceIn.get_MCCBEathFaultIDN(_DeviceSettings) > 0 Then
+            ElseIf Me.DeviceIn.MCCBEarthFault AndAlso Me.DeviceIn.MCCBEathFaultIDN(_DeviceSettings) > 0 Then
                 If element IsNot Nothing Then
                     Dim rcd As TimeAmparesCurve = Nothing
                     If dorigin = EnumDeviceInOrigin.RCDIncomer Then
@@ -462,7 +455,7 @@ Partial Class [CurveViewer]
                     If c.SettingsEnabled Then
                         ' A grip is made only for a setting with more than one value, or for every
                         ' enabled setting of a relay.
-                        If c.Selected.SettingValues.Count > 1 OrElse Me.DeviceIn.DeviceFamelyType = DeviceIn.EnumDeviceInType.Relay Then
+                        If c.Selected.SettingValues.Count > 1 OrElse Me.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay Then
                             ' IARMS grips appear only in arc-flash mode.
                             If (c.Selected.SettingType <> DeviceIn.DeviceSetting.SettingTypes.IARMS OrElse Me.CurveViewer.ARC_Flash_Mode) Then
                                 ' A 1x1 rect turned by π/4 draws as a diamond. It starts at the
@@ -488,7 +481,7 @@ Partial Class [CurveViewer]
                                 Next
                                 ' Relay grips and GC/GT grips exist only in dic_setting. They are
                                 ' never added to the model or to settingGrips.
-                                If Me.DeviceIn.DeviceFamelyType <> DeviceIn.EnumDeviceInType.Relay Then
+                                If Me.DeviceIn.DeviceFamelyType <> DeviceType.EnumDeviceInType.Relay Then
                                     If c.Selected.SettingType <> DeviceIn.DeviceSetting.SettingTypes.GC AndAlso
                                         c.Selected.SettingType <> DeviceIn.DeviceSetting.SettingTypes.GT Then
                                         Me.CurveViewer.ActiveDoc.Model.Entities.InsertAt(0, r)

@@ -18,38 +18,29 @@ Imports vdWindowModule
 #End Region ' Imports
 
 Partial Public Class CurveViewer
-	Inherits UserControl
 
 #Region "CurveInstance"
 
 	Partial Public Class CurveInstance
 
-		Friend CurveViewer As CurveViewer
 
 #Region "Fields"
 
 		''' <summary>
 		''' The color to be used in the Mivitro graphic
 		''' </summary>
-		Private _c As Color
 
 		''' <summary>
 		''' Dictionary with device Settings and VdRect figures. The vdRect figure has settings as a property 
 		''' </summary>
-		Public dic_setting As Dictionary(Of DeviceIn.DeviceSetting, vdRect)
 
-		Private _Curve As List(Of CurvePoint)
-		Private _CurveEarth As List(Of CurvePoint)
 
-		Private _ltCurvePointsAdded As Integer
 
 		''' <summary> Saved from the device's CreateCurve: True if S2 was active when this curve was computed. </summary>
-		Private _s2Active As Boolean
 
 		''' <summary>
 		''' Grips of the settings that are switched off
 		''' </summary>
-		Friend ReadOnly OffGrips As HashSet(Of vdRect)
 
 #End Region 'Fields
 
@@ -634,10 +625,7 @@ Partial Public Class CurveViewer
 				Return _rcd_adjustable
 			End Get
 		End Property
-		Public RCDIDn As Double
-		Public RCDSec As Double
 
-		Private _rcd_adjustable As Boolean
 
 		Public Function RCDAdjustableText() As String
 

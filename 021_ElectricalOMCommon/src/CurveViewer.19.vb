@@ -8,7 +8,6 @@ Imports ElectricalOMCommon.CurveStorage
 Imports ElectricalOMCommon.DB
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
     Partial Public Class CurveInstance
 
@@ -27,6 +26,7 @@ Partial Public Class CurveViewer
             RCD
             RCDIncomer
             HV
+            NA
         End Enum
 
         Enum EnumCurveTypes
@@ -38,6 +38,12 @@ Partial Public Class CurveViewer
             TimeAmpsEarth = 1
             Letthrough = 2
             CurrentLimiting = 3
+            simple_curve
+            LV_Curve
+            TotalLayout
+            TimeCurve
+            Inrush
+            Curve
         End Enum
 
 #End Region
@@ -45,28 +51,8 @@ Partial Public Class CurveViewer
 #Region " RCD Adjustable drawing devices "
 
         ''' <summary>
-        ''' The polyline used to draw the curve max
-        ''' </summary>
-        Private _FigureEarthMax As vdPolyline
-
-        Private _FigureEarthMin As vdPolyline
-
-        ''' <summary>
-        ''' The polyline used to draw the antire RCD curve
-        ''' </summary>
-        Private _FigureEarthWithHatch As vdPolyline
-
-        ''' <summary>
-        ''' An instance  of an eleemnt form SLDDesigner
-        ''' </summary>
-        Private _Element As Object
-
-        Private _DeviceInOrigin As EnumDeviceInOrigin
-
-        ''' <summary>
         ''' The rating of the RCD Adjustable device
         ''' </summary>
-        Public RCDIn As Double
 
         ''' <summary>
         ''' Fills the RCD settings from the element. A SelectivityItemDeviceRCDAdj is checked

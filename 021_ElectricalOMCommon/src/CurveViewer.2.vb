@@ -3,7 +3,6 @@ Imports MiviTro.Professional.vdPrimaries
 Imports MiviTro.Professional.vdObjects
 
 Partial Public Class CurveViewer
-    Inherits System.Windows.Forms.UserControl
 
     ''' <summary>
     ''' Redraws the dashed arc-fault lines for selEl. selEl must not be Nothing. The old lines

@@ -1,5 +1,4 @@
 Partial Public Class CurveViewer
-    Inherits UserControl
 
 
 #Region "Events"

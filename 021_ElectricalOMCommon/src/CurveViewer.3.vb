@@ -16,7 +16,6 @@ Imports DevExpress.XtraReports
 Imports CustomVDFObjects
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
     ''' <summary>
     ''' Rebuilds the logarithmic axes for the given curve type. It then redraws the fault,

@@ -20,7 +20,6 @@ Imports SharedForms
 Imports DevExpress.XtraEditors.ButtonPanel
 
 Partial Public Class CurveViewer
-    Inherits System.Windows.Forms.UserControl
 
     Public Function getGrandingMargin() As List(Of MiviTro.Professional.vdPrimaries.vdFigure)
 

@@ -6,7 +6,6 @@ Imports MiviTro.Professional.vdPrimaries
 Imports MiviTro.Render
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
 #Region "figures"
 

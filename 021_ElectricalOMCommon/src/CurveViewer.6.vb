@@ -7,7 +7,6 @@ Imports MiviTro.Professional.vdPrimaries
 Imports MiviTro.Render
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
 
     ''' <summary>

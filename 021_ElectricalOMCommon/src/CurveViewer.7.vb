@@ -12,20 +12,12 @@ Imports MiviTro.Professional.vdFigures
 Imports MiviTro.Professional.vdObjects
 Imports MiviTro.Professional.vdPrimaries
 Partial Public Class CurveViewer
-    Inherits UserControl
 
 #Region "Grading Margin"
 #End Region
 #Region "inrush"
 #End Region
 #Region "al2"
-    Private _CurveInstances As List(Of CurveInstance)
-
-    Public ReadOnly Property CurveInstances As List(Of CurveInstance)
-        Get
-            Return _CurveInstances
-        End Get
-    End Property
     Friend Function AddCurveInstance(Dev As DeviceIn, devOrigin As CurveInstance.EnumDeviceInOrigin, element As Object) As CurveInstance
         Me.Cursor = Cursors.WaitCursor
         Dim setts As List(Of DeviceIn.DeviceSettingContainer) = Nothing

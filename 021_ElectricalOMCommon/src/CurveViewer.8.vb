@@ -16,7 +16,6 @@ Imports MiviTro.Render
 #End Region
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
 #Region "Starting-curve interactive editor"
 
@@ -402,7 +401,6 @@ Partial Public Class CurveViewer
         Return lines
     End Function
 
-    Private _deltat_areas As List(Of (Def As SelectivityDeltaT, Box As Box, Arrow As Double, Segments As List(Of (Part As MarkPart, A As gPoint, B As gPoint))))
 
     Private Shared Function IsDeltaTArrow(part As MarkPart) As Boolean
         Return part = MarkPart.DeltaArrow1 OrElse part = MarkPart.DeltaArrow2

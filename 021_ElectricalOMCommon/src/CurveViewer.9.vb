@@ -10,7 +10,6 @@ Imports MiviTro.Professional.vdCollections
 Imports MiviTro.Actions
 
 Partial Public Class CurveViewer
-    Inherits UserControl
 
 #Region "Auto-zoom"
 
@@ -302,7 +301,6 @@ Partial Public Class CurveViewer
         Return New System.ValueTuple(Of SelectivityDeltaT, MarkPart)(Nothing, MarkPart.None)
     End Function
 
-    Private _deltat_areas As System.Collections.Generic.List(Of System.ValueTuple(Of SelectivityDeltaT, Box, Double, System.Collections.Generic.List(Of System.ValueTuple(Of MarkPart, gPoint, gPoint))))
 
     ' Remembers where a drag on a measure starts.
     Private Sub DeltaTDragStart(ByVal d As SelectivityDeltaT, ByVal part As MarkPart, ByVal p As gPoint)

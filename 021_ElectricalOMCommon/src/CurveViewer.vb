@@ -370,7 +370,7 @@ Partial Public Class CurveViewer
     ''' background), with English and Greek menu text for each step.
     ''' </summary>
     Private Shared ReadOnly LabelTransparencies _
-        As (alpha As Integer, en As String, el As String)() =
+        As (Alpha As Integer, English As String, Greek As String)() =
             {(0, "Opaque", "Αδιαφανές"),
              (25, "25 %", "25 %"),
              (50, "50 %", "50 %"),

@@ -5,7 +5,6 @@ Imports System.Drawing.Drawing2D
 Imports MiviTro.Actions
 
 Partial Public Class CurveViewer
-    Inherits System.Windows.Forms.UserControl
 
 #Region "privates"
 
@@ -16,7 +15,7 @@ Partial Public Class CurveViewer
     Private Shared Function ManualItemFor(si As SelectivityItemDevice, d As DeviceIn) As SelectivityItemDevice
         If d.RCD_Adjustable = TypeOf si Is SelectivityItemDeviceRCDAdj Then _
             Return si
-        Dim nsi = If(d.RCD_Adjustable, SelectivityItemDeviceRCDAdj.getDefault(si.HV), SelectivityItemDevice.getDefault(si.HV))
+        Dim nsi As SelectivityItemDevice = If(d.RCD_Adjustable, SelectivityItemDeviceRCDAdj.getDefault(si.HV), SelectivityItemDevice.getDefault(si.HV))
         ' Only public properties declared on or inherited by SelectivityItemDevice are copied, so
         ' properties found only on SelectivityItemDeviceRCDAdj keep their getDefault values.
         For Each pi In GetType(SelectivityItemDevice).GetProperties

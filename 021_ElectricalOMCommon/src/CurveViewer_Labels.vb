@@ -5,7 +5,6 @@ Imports MiviTro.Professional.vdFigures
 Imports MiviTro.Render
 
 Partial Public Class CurveViewer
-    Inherits System.Windows.Forms.UserControl
 
     'Curve state
 
@@ -113,7 +112,7 @@ Partial Public Class CurveViewer
     'Moves the setting label's tip to the nearest shown curve of its target
     Private Sub DragLineLabel(l As SelectivitySettingLabel, p As gPoint)
         ' A label whose key matches no current target is left unmoved.
-        Dim target = LineLabelTargets().FirstOrDefault(Function(t) t.Key = l.Key)
+        Dim target = LineLabelTargets().FirstOrDefault(Function(t) t.Key = l.DeviceKey)
         If target Is Nothing Then Exit Sub
         Dim c As New gPoint(p.x + _label_drag_offset.x, p.y + _label_drag_offset.y)
         ' The grip point is kept inside the drawing area.

@@ -121,7 +121,7 @@ Imports System.Drawing
         Get
             If Not Custom AndAlso _element IsNot Nothing Then
 
-                If _element.useCPD AndAlso _element.DeviceInSC.get_IDn_RCD(_element.DeviceSettings) > 0 Then
+                If _element.useCPD AndAlso _element.DeviceInSC.IDn_RCD(_element.DeviceSettings) > 0 Then
                     Return True
                 End If
 
@@ -129,7 +129,7 @@ Imports System.Drawing
                     Return True
                 End If
 
-                If TypeOf _element Is db AndAlso DirectCast(_element, db).HideConductor AndAlso DirectCast(_element, db).useIncomerSC AndAlso DirectCast(_element, db).DeviceInIncomerSC.get_IDn_RCD(DirectCast(_element, db).DeviceSettingsIncomer) > 0 Then
+                If TypeOf _element Is db AndAlso DirectCast(_element, db).HideConductor AndAlso DirectCast(_element, db).useIncomerSC AndAlso DirectCast(_element, db).DeviceInIncomerSC.IDn_RCD(DirectCast(_element, db).DeviceSettingsIncomer) > 0 Then
                     Return True
                 End If
 
@@ -1753,8 +1753,8 @@ Imports System.Drawing
                             ' An incomer device with a residual setting takes precedence over
                             ' a separate incomer RCD. Return ends the fill once the RCD
                             ' columns are set.
-                            If db._useIncomerSC AndAlso db.DeviceInIncomerSC.get_IDn_RCD(db.DeviceSettingsIncomer) > 0 Then
-                                DBRow.RCD_mA = db.DeviceInIncomerSC.get_IDn_RCD(db.DeviceSettingsIncomer)
+                            If db._useIncomerSC AndAlso db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer) > 0 Then
+                                DBRow.RCD_mA = db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer)
                                 DBRow.RCD_A = db.IncomerInn
                                 DBRow.RCD_BSEN = db.DeviceInIncomerSC.DeviceFamelyParent.Compliance
                                 DBRow.RCD_Type = db.rcbo_type_incomer

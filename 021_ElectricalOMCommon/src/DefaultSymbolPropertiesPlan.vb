@@ -118,7 +118,7 @@ Public Class DefaultSymbolPropertiesPlan
 
     ' Retrieving option values
     Public Shared Function getOption(ByVal Opt As CADPlanDefaultSymbolOptions) As Object
-        Dim totalms = Environment.TickCount64
+        Dim totalms = Environment.TickCount
 
         SyncLock _optCache
             ' A cached Nothing is also served for up to OptionCacheMs, so a missing value is not

@@ -648,6 +648,16 @@
         Return r
     End Function
 
+    ''' <summary>The curve codes one stage of the relay editor offers: those of a "4,6,8" list, or,
+    ''' for an empty list, every curve that RelayCurveAllowed allows without a list (no 12Is-based
+    ''' and no library curve).</summary>
+    Public Shared Function ParseCurvesForEditor(stageCurves As String, relayTypes As List(Of EnumRelayType)) As HashSet(Of Integer)
+        If String.IsNullOrWhiteSpace(stageCurves) Then
+            Return New HashSet(Of Integer)(relayTypes.Where(Function(t) Not IsCurveFrom12Is(t) AndAlso Not IsLibCurve(t)).Select(Function(t) CInt(t)))
+        End If
+        Return ParseRelayCurveLists(stageCurves)(0)
+    End Function
+
 
     Public ReadOnly Property DeviceInList As List(Of DeviceIn)
         Get

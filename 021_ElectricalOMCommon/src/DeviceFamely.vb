@@ -90,6 +90,19 @@ Partial Public Class DeviceFamely
         ''' Fixed at 999, so it falls outside every range test above.
         ''' </summary>
         <Description("None")> None = 999
+        IDMT
+        STD
+        DP
+        U1
+        U2
+        U3
+        U4
+        ANSI_DT
+        ANSILI1944
+        IEC_EI_120
+        IEC_LTI_120
+        IEC_EI_HV_GEC
+        REYROLLE_HS
     End Enum
 
 End Class

@@ -87,7 +87,7 @@ Partial Class DeviceIn
                             End If
                         Else
                             'see if the device has a setting container for the current stage and deviceCTCurve type
-                            Dim toAdd As DeviceIn.DeviceSettingContainer = din.Settings.FirstOrDefault(Function(dc) Not CType(dc.Selected, DeviceSettingRelay).relayCurve = DeviceFamely.EnumRelayType.None AndAlso dc.relay_curve_no = i AndAlso ((Not ef AndAlso (TypeOf dc.Selected Is DeviceSettingCurrent) AndAlso dc.Selected.SettingType = DeviceSetting.SettingTypes.LC) OrElse ((ef AndAlso (TypeOf dc.Selected Is DeviceSettingCurrent) AndAlso dc.Selected.SettingType = DeviceSetting.SettingTypes.IC)) AndAlso dc.relayCT = ef))
+                            Dim toAdd As DeviceIn.DeviceSettingContainer = din.Settings.FirstOrDefault(Function(dc) Not CType(dc.Selected, DeviceSettingRelay).relayCurve = DeviceFamely.EnumRelayType.None AndAlso dc.relay_curve_no = i AndAlso ((Not ef AndAlso (TypeOf dc.Selected Is DeviceIn.DeviceSetting) AndAlso dc.Selected.SettingType = DeviceSetting.SettingTypes.LC) OrElse ((ef AndAlso (TypeOf dc.Selected Is DeviceIn.DeviceSetting) AndAlso dc.Selected.SettingType = DeviceSetting.SettingTypes.IC)) AndAlso dc.relayCT = ef))
                             ' With no template the stage is neither added nor counted.
                             If (toAdd IsNot Nothing) Then
                                 'add relay curve stage no to turn it off as it is off, not just add it and allow values

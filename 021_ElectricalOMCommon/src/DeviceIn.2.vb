@@ -296,7 +296,6 @@ Partial Public Class DeviceIn
     ''' <summary>
     ''' LawTop is the time returned below pick-up and the ceiling for generated long-time curves.
     ''' </summary>
-    Private Const LawTop As Double = 10000.0
 
     ''' <summary>
     ''' Gives the point at x1 on a line of slope s through (x2, y2), e.g. s −2, x1 2, x2 1 and y2 3

@@ -3,7 +3,6 @@ Partial Public Class DeviceIn
     ''' <summary>
     ''' Every curve time is clamped between these two bounds.
     ''' </summary>
-    Private Const LawTop As Double = 10000.0
 
     ''' <summary>
     ''' Builds the combined trip curve of all relay stages that match Earth. It returns Nothing for

@@ -6,7 +6,6 @@ Partial Public Class DeviceIn
 
 #Region "Laws"
 
-    Private Const LawTop As Double = 10000.0
 
     ''' <summary>
     ''' Extends the trip curve rc with points derived from the let-through points (time = I²t / I²).

@@ -12,7 +12,6 @@ Partial Public Class DeviceIn
     ''' Times at or above LawTop mean the stage never operates, and RelayStageNominalTime turns them
     ''' into -1.
     ''' </summary>
-    Const LawTop As Double = 10000
 
     ' the standard curve constants of the mostly used relay curves
 
@@ -334,7 +333,6 @@ Partial Public Class DeviceIn
     <Serializable> Partial Public Class DeviceSettingContainer
         <OptionalField> Public LTCurveByTripUnit As Boolean
         <NonSerialized> Friend _of_device As Boolean
-        <NonSerialized> Friend _din As DeviceIn
 
         ''' <summary>
         ''' Whether the selected setting is an earth fault one (GC or CT)

@@ -816,6 +816,8 @@ Partial Public Class DeviceIn
             IARMS
             S2C
             S2T
+            Rating
+            Iu
         End Enum
         Public Enum SettingValueTypes
             Multiplier

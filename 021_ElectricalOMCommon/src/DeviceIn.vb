@@ -54,8 +54,6 @@ Partial Public Class DeviceIn
 	Private Const LawChordTol As Double = 0.00217
 
 	Private Const TerasakiChordTol As Double = 0.0107
-	Private Const LawTop As Double = 10000.0
-	Private Const LawInstant As Double = 0.01
 
 	Private Shared ReadOnly AnsiCurveConstants As Dictionary(Of DeviceFamely.EnumRelayType, Double()) = New Dictionary(Of DeviceFamely.EnumRelayType, Double())() From {
 	 {DeviceFamely.EnumRelayType.ANSI_EI, New Double() {28.2, 0.1217, 2.0}},

@@ -1,4 +1,10 @@
 <Serializable()> Public Class DeviceType
+	''' <summary>RCD kinds and the relay name, as stored in RCD_Type and shown in labels.</summary>
+	Public Const GFCI As String = "GFCI"
+	Public Const ELR As String = "ELR"
+	Public Const GFR As String = "GFR"
+	Public Const Relay As String = "Relay"
+
 
 	Private _Id As String
 	Public ReadOnly Property Id() As String
@@ -51,6 +57,8 @@
 		Relay
 		MPCB
 		OverloadRelay
+		Generic
+		NoneSpecific
 	End Enum
 	Public Enum MlogicType
 		None

@@ -274,6 +274,23 @@ Partial Public Class DevicesSequence
             _seq_stop(True)
         End Try
     End Sub
+    'Starts the overlay on the schematic with every circuit of the steps; the fault is at the start
+    'or the end of the element as the chosen fault level says
+    Private Function _seq_start_overlay(draw As Boolean, fit As Boolean) As Boolean
+        If Not _seq_can_play() OrElse _seq_steps Is Nothing Then Return False
+        Dim nodes As New List(Of Object)
+        Dim kinds As New List(Of Integer)
+        For Each s As List(Of DataGridViewRow) In _seq_steps
+            For Each row As DataGridViewRow In s
+                nodes.Add(row.Cells(0).Value)
+                kinds.Add(_seq_row_kind(row))
+            Next
+        Next
+        Dim atEnd As Boolean = ComboBox1.SelectedIndex = 1 OrElse ComboBox1.SelectedIndex = 2
+        _seq_shown = el.___main.SequenceOverlayStart(el, atEnd, CheckAutoZoom.Checked, nodes, kinds, draw, fit)
+        ButtonStop.Enabled = _seq_shown
+        Return _seq_shown
+    End Function
     'Stops the playing timer, and when <clear> also removes the overlay and resets the slider
     Private Sub _seq_stop(clear As Boolean)
         ' Without clear only playback stops; the overlay and slider stay as they are.

@@ -185,7 +185,7 @@ Public Class Discrimination
         Dim result As New MiviTro.Professional.vdFigures.vdPolyline(Nothing, vert)
         ' ConditionalWeakTable does not keep the source polyline alive; the entry goes away with
         ' it.
-        _extendedToTop.AddOrUpdate(p, New ExtendedToTopKept With {
+        _extendedToTop.Remove(p) : _extendedToTop.Add(p, New ExtendedToTopKept With {
             .Count = vertexes.Count,
             .FirstX = first.x, .FirstY = first.y,
             .LastX = last.x, .LastY = last.y,

@@ -78,11 +78,11 @@ Public Class DiscriminationTable
 
             ' The table is registered in XML before the rows are built. The zeroed cells below are
             ' not written until they are edited.
-            _devfUpStream.AddDiscriminationTable(devfDownStream,, Nothing)
+            _devfUpStream.AddDiscriminationTable(devfDownStream, False, Nothing)
 
         ElseIf _devfUpStreamDeviceIn IsNot Nothing Then
 
-            _devfUpStreamDeviceIn.DeviceFamelyXBinder.AddDiscriminationTable(devfDownStream,, _devfUpStreamDeviceIn.Id)
+            _devfUpStreamDeviceIn.DeviceFamelyXBinder.AddDiscriminationTable(devfDownStream, False, _devfUpStreamDeviceIn.Id)
 
         End If
 

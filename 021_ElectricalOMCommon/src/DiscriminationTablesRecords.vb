@@ -57,7 +57,7 @@ Public Class DiscriminationTablesRecords
     ''' DiscriminationEnergyTxt. Pass element as Nothing to get only the result. UpInn is a ByVal
     ''' copy, so the rounding below never changes the caller's value.
     ''' </summary>
-    Public Function CheckTableDiscrimination(Device_Up As DeviceIn, UpInn As Double, Device_Down As DeviceIn, DownInn As Double, Max_Fault_Down As Double, element As Electrical.element, IncomerCheck As Boolean) As DiscriminationTableResult
+    Public Function CheckTableDiscrimination(Device_Up As DeviceIn, UpInn As Double, Device_Down As DeviceIn, DownInn As Double, Max_Fault_Down As Double, element As element, IncomerCheck As Boolean) As DiscriminationTableResult
         If Device_Up IsNot Nothing Then
             ' String.Compare here is case-sensitive, so only this exact spelling keeps the
             ' caller's UpInn. Any other manufacturer is looked up by the device rating instead.
@@ -263,7 +263,7 @@ Public Class DiscriminationTablesRecords
     ''' Gives the same verdicts as CheckTableDiscrimination, but reads the Tables and Totals
     ''' dictionaries, which are loaded on demand, instead of the DTDs.
     ''' </summary>
-    Public Function CheckTableDiscrimination_OBS(Device_Up As DeviceIn, UpInn As Double, Device_Down As DeviceIn, DownInn As Double, Max_Fault_Down As Double, element As Electrical.element, IncomerCheck As Boolean) As DiscriminationTableResult
+    Public Function CheckTableDiscrimination_OBS(Device_Up As DeviceIn, UpInn As Double, Device_Down As DeviceIn, DownInn As Double, Max_Fault_Down As Double, element As element, IncomerCheck As Boolean) As DiscriminationTableResult
         If Device_Up IsNot Nothing Then
             If String.Compare(Device_Up.DeviceFamelyParent.DeviceType.ManufactureKey, "Schneider Electric") <> 0 Then
                 UpInn = Device_Up.Rating

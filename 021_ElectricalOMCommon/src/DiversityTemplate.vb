@@ -432,7 +432,7 @@ Public Class DiversityTemplate
         ' leaves the previous library unchanged.
         Dim fileNew = LibraryFile() & ".tmp"
         WriteFile(fileNew, templates)
-        File.Move(fileNew, LibraryFile, True)
+        File.Copy(fileNew, LibraryFile, True) : File.Delete(fileNew)
 
     End Sub
 

@@ -35,6 +35,7 @@ Partial Public Class DrawingCommands
         Schematic = 0
         SymbolBuilder = 1
         Plan = 3
+        Schematics = Schematic
     End Enum
 
     ''' <summary>

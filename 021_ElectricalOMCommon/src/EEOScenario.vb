@@ -235,8 +235,8 @@ Public Class EEOScenario
             ' found, a random pair is crossed and may be one chromosome twice.
             Do While tries < 100
                 tries += 1
-                Dim c1 As Chromosome = _epocs(_running_epoc)(Random.Next(0, _max_pop_active))
-                Dim c2 As Chromosome = _epocs(_running_epoc)(Random.Next(0, _max_pop_active))
+                Dim c1 As Chromosome = _epocs(_running_epoc)(FunctionsEEO.Random.Next(0, _max_pop_active))
+                Dim c2 As Chromosome = _epocs(_running_epoc)(FunctionsEEO.Random.Next(0, _max_pop_active))
                 If c1 IsNot c2 AndAlso c1.CompareCost <> c2.CompareCost Then '2 different
                     tochotomy.Add(c1)
                     tochotomy.Add(c2)
@@ -250,7 +250,7 @@ Public Class EEOScenario
                 Next
             Else
                 'no other way out: it found no matches,,,
-                For Each c As Chromosome In Chromosome.Crossover(_epocs(_running_epoc)(Random.Next(0, _max_pop_active)), _epocs(_running_epoc)(Random.Next(0, _max_pop_active)))
+                For Each c As Chromosome In Chromosome.Crossover(_epocs(_running_epoc)(FunctionsEEO.Random.Next(0, _max_pop_active)), _epocs(_running_epoc)(FunctionsEEO.Random.Next(0, _max_pop_active)))
                     Me.CalcCost(c)
                     _epocs(_running_epoc).Add(c)
                 Next

@@ -497,7 +497,7 @@ Partial Public Module Electrical2OMeditionFunctions
     ''' Any lang other than "_en" gets the Greek texts. Ground and electrode indexes outside the
     ''' listed values leave their descriptions as they were.
     ''' </summary>
-    Public Function fixSupplySettingsLang(supply As Data.EnergyProviders.supply)
+    Public Function fixSupplySettingsLang(supply As supply)
         If lang = "_en" Then
             If supply.SystemDetailTTground = 0 Then
                 supply.SystemDetailTTgroundDescription = "Swamplike"
@@ -577,7 +577,7 @@ Partial Public Module Electrical2OMeditionFunctions
     ''' InstallationSetting must not be Nothing, because Length is read first. An empty string is
     ''' left unchanged.
     ''' </summary>
-    Public Function fixInstallationSettingsLang(element As Data.Element)
+    Public Function fixInstallationSettingsLang(element As element)
         If element.InstallationSetting.Length > 0 Then
             If lang = "_en" Then
                 ' The Contains tests look for word fragments, but Replace needs the full phrase.
@@ -626,7 +626,7 @@ Partial Public Module Electrical2OMeditionFunctions
     ''' <summary>
     ''' A non-zero Cc1Value set on the element overrides the table lookup.
     ''' </summary>
-    Function getDepthFromCc1_index(el As Data.Element, index As Integer, m As Integer) As Double
+    Function getDepthFromCc1_index(el As element, index As Integer, m As Integer) As Double
         If el.Cc1Value <> 0 Then
             Return el.Cc1Value
         End If

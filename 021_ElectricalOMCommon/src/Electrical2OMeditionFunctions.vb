@@ -719,7 +719,7 @@ Partial Public Module Electrical2OMeditionFunctions
         Dim Ck As Double = 1
         ' Ci applies only under the German core regulation with a method that is not AS/NZS.
         ' Otherwise it is forced to 1.
-        If GlobalData.CoreRegulation <> CoreRegulations.Germany OrElse ASNZS_Functions.IsASNZSMethod(Installmethod) Then Ci = 1
+        If GlobalData.CoreRegulation <> EnumCoreRegulation.Germany OrElse ASNZS_Functions.IsASNZSMethod(Installmethod) Then Ci = 1
 
         If element Is Nothing Then
             If Installmethod = 22 OrElse (Installmethod = 21 AndAlso EN60947) OrElse ASNZS_Functions.IsASNZSGroundMethod(Installmethod) Then

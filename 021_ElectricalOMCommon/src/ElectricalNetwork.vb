@@ -549,7 +549,7 @@ Public Class ElectricalNetwork
                         If Lt.TreeNodeType = EnumTreeNodeType.FC Then
 
                             Dim phV As Double
-                            If E.type = EnumElectricalBusType.Single_Phase Then
+                            If E.type = db.EnumType.SinglePhase Then
                                 ' Scaling value for this bus voltage. For example, 400 gives 1e6 /
                                 ' (400 * 1.732) = 1443.4.
                                 phV = (1000000 / (B.NominalVoltage1Ph))
@@ -621,8 +621,8 @@ Public Class ElectricalNetwork
                 Dim iFrom = itm.FromBus * 4 + ph
                 Dim iTo = itm.ToBus * 4 + ph
 
-                matWYLOAD.At(iFrom, iFrom, +Ybr)
-                matWYLOAD.At(iTo, iTo, +Ybr)
+                matWYLOAD.At(iFrom, iFrom, Ybr)
+                matWYLOAD.At(iTo, iTo, Ybr)
                 matWYLOAD.At(iFrom, iTo, -Ybr)
                 matWYLOAD.At(iTo, iFrom, -Ybr)
             Next

@@ -18,4 +18,5 @@ Public Enum EnumElementStatus
     ''' Element is estimated. Item is not field by field surveyed.
     ''' </summary>
     Estimated
+    EMPTY
 End Enum

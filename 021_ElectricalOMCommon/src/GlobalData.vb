@@ -293,6 +293,7 @@ Public Class GlobalData
         IEC60364
         NEC_USA
         AS_NZS3000      ' Australia/New Zealand regulations
+        Germany
     End Enum
 
 

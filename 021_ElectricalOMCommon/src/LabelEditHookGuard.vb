@@ -73,11 +73,11 @@ Partial Public NotInheritable Class LabelEditHookGuard
         If Not s_guards.TryGetValue(tree, guard) Then
             guard = New LabelEditHookGuard(tree)
             s_guards.Add(tree, guard)
-            AddHandler tree.HandleCreated, Sub() guard.AssignTo(tree.Handle)
+            AddHandler tree.HandleCreated, Sub() guard.AssignHandle(tree.Handle)
 
             ' HandleCreated will not fire for a handle that already exists.
             If tree.IsHandleCreated Then
-                guard.AssignTo(tree.Handle)
+                guard.AssignHandle(tree.Handle)
             End If
         End If
     End Sub
@@ -113,6 +113,18 @@ Partial Public NotInheritable Class LabelEditHookGuard
         Dim code = Marshal.ReadInt32(lParam, 2 * IntPtr.Size)
         Return code = TVN_BEGINLABELEDITW OrElse code = TVN_ENDLABELEDITW
     End Function
+
+    ''' <summary>
+    ''' Takes down the two win-event hooks a label-edit helper installed and marks them gone.
+    ''' </summary>
+    Private Shared Sub RemoveHooks(helper As Object)
+        If helper Is Nothing OrElse Not CBool(s_hooksInstalledField.GetValue(helper)) Then Return
+        For Each f In s_hookFields
+            Dim hook = ReadPointer(f.GetValue(helper))
+            If hook <> IntPtr.Zero Then UnhookWinEvent(hook)
+        Next
+        s_hooksInstalledField.SetValue(helper, False)
+    End Sub
 
     Private Shared Function ReadPointer(boxed As Object) As IntPtr
         ' Pinning keeps the boxed value's address fixed while it is read, and Finally always

@@ -36,6 +36,7 @@ Public Class OverloadRelayCurve
         <Description("Class 10")> Class10 = 2           '4-10 s @ 7.2 Ir
         <Description("Class 20")> Class20 = 3        '6-20 s @ 7.2 Ir
         <Description("Class 30")> Class30 = 4            '9-30 s @ 7.2 Ir
+        NoClass = NA
     End Enum
 
     ''' <summary>

@@ -22,6 +22,11 @@ Partial Public Class PDEditor
 
     End Sub
 
+    ' The relay-details button shows and hides with the relay panel.
+    Private Sub ju()
+        ButtonRelayCurves.Visible = PanelRelay.Visible
+    End Sub
+
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths

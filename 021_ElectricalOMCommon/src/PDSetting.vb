@@ -10,7 +10,7 @@ Public Class PDSetting
     ''' <summary>
     ''' Oggetto <see cref="DeviceSettingContainer"/> legato al PDSetting.
     ''' </summary>
-    Friend _DeviceSettingContainer As DeviceSettingContainer
+    Friend _DeviceSettingContainer As DeviceIn.DeviceSettingContainer
 
     ''' <summary>
     ''' Gestione dei settings che consentono l'analaisi 2D e 3D
@@ -57,10 +57,10 @@ Public Class PDSetting
     ''' <summary>
     ''' Device associata all'user control.
     ''' </summary>
-    Public ReadOnly Property CurveInstance As CurveInstance
+    Public ReadOnly Property CurveInstance As CurveViewer.CurveInstance
         Get
             If VdRect Is Nothing Then Return Nothing
-            Return DirectCast(VdRect.XProperties.FindName("CurveInstance").PropValue, CurveInstance)
+            Return DirectCast(VdRect.XProperties.FindName("CurveInstance").PropValue, CurveViewer.CurveInstance)
         End Get
     End Property
     ''' <summary>
@@ -68,7 +68,7 @@ Public Class PDSetting
     ''' </summary>
     ''' <param name="ds">Oggetto <see cref="DeviceSettingContainer"/> di riferimento.</param>
     ''' <param name="pdsettings">Gestione dei settings che consentono l'analaisi 2D e 3D</param>
-    Public Sub New(ds As DeviceSettingContainer, pdsettings As PDSettings)
+    Public Sub New(ds As DeviceIn.DeviceSettingContainer, pdsettings As PDSettings)
 
         ' Chiamata richiesta da progettazione.
         InitializeComponent()
@@ -91,7 +91,7 @@ Public Class PDSetting
         End If
         ' With a single label there is nothing to choose, so the slider is hidden.
         If DeviceSetting.SettingLabels.Count = 1 Then TrackBarValues.Visible = False
-        For Each ds1 As DeviceSetting In ds.Settings
+        For Each ds1 As DeviceIn.DeviceSetting In ds.Settings
             ComboBoxSettingCategory.Items.Add(ds1.Setting)
         Next
 
@@ -305,7 +305,7 @@ Public Class PDSetting
         ' Axis points, all curve legends and the redraw are refreshed after every setting change,
         ' followed by the Ir update in PDSettings.
         CurveInstance.SetAxisPointFromDeviceSettings()
-        For Each curve_norm As CurveInstance In CurveInstance.CurveViewer.CurveInstances
+        For Each curve_norm As CurveViewer.CurveInstance In CurveInstance.CurveViewer.CurveInstances
             curve_norm.LegendShape.Update()
         Next
         CurveInstance.CurveViewer.ActiveDoc.Redraw(True)

@@ -7,6 +7,17 @@ Public Class PDSettings
     Private _settings As List(Of DeviceSettingContainer)
     Private _ci As CurveViewer.CurveInstance
 
+    ''' <summary>Holds back layout and painting of the control while its children are rebuilt.</summary>
+    Private Shared Sub SuspendPaint(c As Control)
+        c.SuspendLayout()
+    End Sub
+
+    ''' <summary>Lets the control lay out and paint again; refresh repaints it at once.</summary>
+    Private Shared Sub ResumePaint(c As Control, refresh As Boolean)
+        c.ResumeLayout(True)
+        If refresh Then c.Refresh()
+    End Sub
+
     Friend WithEvents ZSI As CheckBox
     Friend WithEvents infoZSI As PictureBox
 

@@ -11,7 +11,6 @@ Partial Public Class PDViewer
     Inherits UserControl
 
     Public _main As Object
-    Public Property SelectedNode As element
 
     Private Sub ToolStripButtonExtract_Click(sender As Object, e As EventArgs) Handles ToolStripButtonExtract.Click
         Try
@@ -266,7 +265,7 @@ Partial Public Class PDViewer
         If UpstreamForTables IsNot Nothing AndAlso DownStreamForTables IsNot Nothing Then
             Dim f As New DiscriminationTablePreview
             ' When no table matches, a message is shown and the preview dialog never opens.
-            If GlobalData.DiscriminationTablesRecords.CheckTableDiscrimination(UpstreamForTables, UpInnForTables, DownStreamForTables, DownInnForTables, IscMaxForTables, Nothing, False) = DiscriminationTable.ReturnCode.Nosuchtable Then
+            If GlobalData.DiscriminationTablesRecords.CheckTableDiscrimination(UpstreamForTables, UpInnForTables, DownStreamForTables, DownInnForTables, IscMaxForTables, Nothing, False) = DiscriminationTablesRecords.DiscriminationTableResult.NotFound Then
                 MessageBox.Show("No selectivity table found for: " & vbCrLf & vbCrLf &
                                 "Upstream:" & vbCrLf &
                                 UpstreamForTables.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name & "\" &

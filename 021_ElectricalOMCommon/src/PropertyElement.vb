@@ -249,10 +249,10 @@ Public Class PropertyElement
                             ' is a DB_board db that is a switchboard. The TypeOf test keeps the
                             ' parent cast from failing.
                             add = False
-                            If CType(OriginalObject, db).type = GlobalData.db.enumDBtype.Sub_board AndAlso
+                            If CType(OriginalObject, db).type = db.EnumType.SinglePhase AndAlso
                             CType(OriginalObject, db).Parent IsNot Nothing AndAlso
                             TypeOf CType(OriginalObject, db).Parent Is db AndAlso
-                            CType(CType(OriginalObject, db).Parent, db).type = GlobalData.db.enumDBtype.DB_board AndAlso
+                            CType(CType(OriginalObject, db).Parent, db).type = db.EnumType.ThreePhase AndAlso
                             CType(CType(OriginalObject, db).Parent, db).isSwitchboard AndAlso
                             Not CType(OriginalObject, db).DC Then add = True
                         ElseIf origProp.Name = "UseCableIDForPropertyGrid" Then
@@ -271,10 +271,10 @@ Public Class PropertyElement
                         ElseIf origProp.Name = "phaseForSwitchBoardPropertyGrid" Then
                             add = False
                             ' Same sub-board rule as for a db.
-                            If CType(OriginalObject, element).type = GlobalData.db.enumDBtype.Sub_board AndAlso
+                            If CType(OriginalObject, element).type = db.EnumType.SinglePhase AndAlso
                         CType(OriginalObject, element).Parent IsNot Nothing AndAlso
                             CType(CType(OriginalObject, element).Parent, db).isSwitchboard AndAlso
-                        CType(CType(OriginalObject, element).Parent, db).type = GlobalData.db.enumDBtype.DB_board AndAlso
+                        CType(CType(OriginalObject, element).Parent, db).type = db.EnumType.ThreePhase AndAlso
                             Not CType(OriginalObject, element).DC Then add = True
                         ElseIf origProp.Name = "CableIDForPropertyGrid" OrElse
                                 origProp.Name = "UseCableIDForPropertyGrid" Then
@@ -318,21 +318,21 @@ Public Class PropertyElement
 
 #Region "ICustomTypeDescriptorEx"
 
-    Public ReadOnly Property RequireRegisteredTypes() As Boolean? Implements ICustomTypeDescriptor.RequireRegisteredTypes
+    Public ReadOnly Property RequireRegisteredTypes() As Boolean?
         Get
             Return Nothing
         End Get
     End Property
 
-    Public Function GetConverterFromRegisteredType() As TypeConverter Implements ICustomTypeDescriptor.GetConverterFromRegisteredType
+    Public Function GetConverterFromRegisteredType() As TypeConverter
         Return GetConverter()
     End Function
 
-    Public Function GetEventsFromRegisteredType() As EventDescriptorCollection Implements ICustomTypeDescriptor.GetEventsFromRegisteredType
+    Public Function GetEventsFromRegisteredType() As EventDescriptorCollection
         Return GetEvents()
     End Function
 
-    Public Function GetPropertiesFromRegisteredType() As PropertyDescriptorCollection Implements ICustomTypeDescriptor.GetPropertiesFromRegisteredType
+    Public Function GetPropertiesFromRegisteredType() As PropertyDescriptorCollection
         ' Forwards to the parameterless overloads, so this also returns Nothing for properties.
         Return GetProperties()
     End Function

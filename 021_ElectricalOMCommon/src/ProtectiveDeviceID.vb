@@ -69,7 +69,7 @@ Public Class ProtectiveDeviceID
             End If
 
             If dbelement.use_isolating_switch Then
-                Me.TextBoxIsolator.Text = dbelement.SwitchDescriptions
+                Me.TextBoxIsolator.Text = dbelement.SwitchDescriptions(True)
                 Me.TextBoxIsolator_ID.Text = dbelement.ISOLID
                 Me.CheckBoxUseIsol.Checked = dbelement.IsolIDUse
                 Me.CheckBoxDescrIsol.Checked = dbelement.IsolCustomUse

@@ -299,10 +299,6 @@ Public Module PublishDevs
    GlobalData.DeviceFamelies.Clear()
    GlobalData.DeviceTypes.Clear()
    GlobalData.DeviceIns.Clear()
-   GlobalData.DeviceManufactures.TrimExcess()
-   GlobalData.DeviceFamelies.TrimExcess()
-   GlobalData.DeviceTypes.TrimExcess()
-   GlobalData.DeviceIns.TrimExcess()
 
    For Each xm In mans
     xz.Root.Add(xm)

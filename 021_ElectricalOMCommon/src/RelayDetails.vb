@@ -75,6 +75,18 @@ Public Class RelayDetails
         Return If(_satCurveMap.TryGetValue(t, s), s, 0)
     End Function
 
+    ''' <summary>The minimum-operate-time setting range from MinOpRange ("phase|earth"): one part
+    ''' serves both, a blank part means none for that side. Nothing when the relay has none.</summary>
+    Public Function RelayMinOpRange(earth As Boolean) As RelayValueSet
+        If String.IsNullOrWhiteSpace(MinOpRange) Then Return Nothing
+        If _minOpSets Is Nothing Then
+            Dim parts As String() = MinOpRange.Split("|"c)
+            Dim phase As RelayValueSet = If(parts(0).Trim() = "", Nothing, RelayValueSet.Parse(parts(0)))
+            _minOpSets = {phase, If(parts.Length = 1, phase, If(parts(1).Trim() = "", Nothing, RelayValueSet.Parse(parts(1))))}
+        End If
+        Return _minOpSets(If(earth, 1, 0))
+    End Function
+
     Public ReadOnly Property RelayMinOpTime As Double
         Get
             Return MinOpTime

@@ -50,11 +50,11 @@ Imports DevExpress.XtraRichEdit
         FullPath = IO.Path.GetFullPath(file)
         RelativePath = Nothing
         Dim _projectDir As String = ProjectFolder(projectFile)
-        ' Paths must share a root because GetRelativePath returns the target unchanged across
+        ' Paths must share a root because no relative path leads across
         ' drives. For a project in D:\Jobs\A and a file D:\Jobs\S\x.pdf, the relative path is
         ' "..\S\x.pdf".
         If _projectDir IsNot Nothing AndAlso IO.Path.GetPathRoot(_projectDir).Equals(IO.Path.GetPathRoot(FullPath), StringComparison.OrdinalIgnoreCase) Then
-            RelativePath = IO.Path.GetRelativePath(_projectDir, FullPath)
+            RelativePath = Uri.UnescapeDataString(New Uri(_projectDir.TrimEnd("\"c, "/"c) & "/").MakeRelativeUri(New Uri(FullPath)).ToString()).Replace("/"c, IO.Path.DirectorySeparatorChar)
         End If
     End Sub
 

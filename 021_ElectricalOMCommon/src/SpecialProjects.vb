@@ -670,6 +670,8 @@ Public Class PremisesSettings
         PhotoVoltaics
         IndustrialInstallation
         MultipleDomestic
+        DwellingHouse
+        SingleDomestic
     End Enum
     Public Enum EnumTouchVoltage
         TV_50

@@ -14,8 +14,6 @@ Partial Public Class SymbolBuilder
     Inherits System.Windows.Forms.Form
 
     Public WithEvents BaseControl As MiviTroBaseControl
-    Public Property ActivePage As String
-    Public Property Pages As Dictionary(Of vdLayer, TreeNode)
 
     Private Sub SymbolBuilder_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 

@@ -106,11 +106,11 @@ Partial Public Class SymbolBuilder
     Public FrameAttributes As Dictionary(Of String, String)
 
 
-    Private Property ActivePage As String
+    Public Property ActivePage As String
     ''' <summary>
     ''' Pages is also Nothing until assigned, since the property has no initializer.
     ''' </summary>
-    Private Property Pages As Dictionary(Of vdLayer, TreeNode)
+    Public Property Pages As Dictionary(Of vdLayer, TreeNode)
     Dim ActionStart As Boolean
 
 #Region "Form Events"

@@ -470,7 +470,7 @@ Partial Public Class db
             InitMainDBForCalcs_NEW(n)
             Return
         End If
-        SupplyConnection = n.SupplyConnection()
+        SupplyConnection = n.SupplyConnection
         ' The limited currents start equal to the declared currents and change only when meter
         ' tails are added below.
         n.isFaultLimited = False

@@ -199,7 +199,7 @@ Partial Public Class db
         ' board's list is kept, not emptied.
         If dbs.MobileEOM_DBTests IsNot Nothing Then
             MobileEOM_DBTests = New List(Of DBTest)
-            For Each t In dbs.MobileEOM_DBTests
+            For Each t As DBTest In dbs.MobileEOM_DBTests
                 MobileEOM_DBTests.Add(t.Clone(Me, Nothing))
             Next
         End If

@@ -820,7 +820,7 @@ Partial Public Class db
                     If _IncomerIDn_RCD = 0 Then _IncomerIDn_RCD = 30
                     Return _IncomerIDn_RCD
                 Else
-                    Return DeviceInIncomerRCD.IDn_RCD()
+                    Return DeviceInIncomerRCD.IDn_RCD(Nothing)
                 End If
 
             Else

@@ -314,6 +314,13 @@ Partial Public Class db
     ''' Sets the defaults for a new board. Any value set here can be overwritten by _mirror at
     ''' the end.
     ''' </summary>
+    ''' <summary>
+    ''' A new board with the defaults below and nothing copied.
+    ''' </summary>
+    Public Sub New()
+        Me.New(Nothing, 0)
+    End Sub
+
     Public Sub New(ByVal db As db, ByVal e As Integer)
         MyBase.New(db, e)
         Me.PremisesSettings = New PremisesSettings()
@@ -526,7 +533,7 @@ Partial Public Class db
         ' db must not be Nothing here, because GetType is called on it. The exact type check
         ' skips mirroring when the source is a subclass of db. This step runs last so the
         ' mirrored values overwrite the defaults set above.
-        If db.GetType() Is GetType(db) Then
+        If db IsNot Nothing AndAlso db.GetType() Is GetType(db) Then
             _mirror(db)
         End If
 

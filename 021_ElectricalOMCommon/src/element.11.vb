@@ -73,7 +73,7 @@ Partial Public Class element '							element
 				Case Color.Sienna
 					ph = "L1"
 					ph = PhaseLabelL1(Me, False)
-					If GlobalData.ColorScheme = GlobalData.ColorSchemeENUM.IEC Then
+					If GlobalData.ColorScheme = EnumColorScheme.BrownBlackGray Then
 						ph_col = "Br"
 					Else
 						ph_col = "R"
@@ -81,7 +81,7 @@ Partial Public Class element '							element
 				Case Color.Black
 					ph = "L2"
 					ph = PhaseLabelL2(Me, False)
-					If GlobalData.ColorScheme = GlobalData.ColorSchemeENUM.IEC Then
+					If GlobalData.ColorScheme = EnumColorScheme.BrownBlackGray Then
 						ph_col = "Bl"
 					Else
 						ph_col = "Y"
@@ -89,7 +89,7 @@ Partial Public Class element '							element
 				Case Color.Gray
 					ph = "L3"
 					ph = PhaseLabelL3(Me, False)
-					If GlobalData.ColorScheme = GlobalData.ColorSchemeENUM.IEC Then
+					If GlobalData.ColorScheme = EnumColorScheme.BrownBlackGray Then
 						ph_col = "Gr"
 					Else
 						ph_col = "B"
@@ -97,7 +97,7 @@ Partial Public Class element '							element
 				Case Color.White
 					If Me.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Spare AndAlso DirectCast(Me, spare)._auto_node Then
 						ph = PhaseLabelL1(Me, False) & "," & PhaseLabelL2(Me, False) & "," & PhaseLabelL3(Me, False)
-						If GlobalData.ColorScheme = GlobalData.ColorSchemeENUM.IEC Then
+						If GlobalData.ColorScheme = EnumColorScheme.BrownBlackGray Then
 							ph_col = "BrBlGr"
 						Else
 							ph_col = "RYB"
@@ -106,7 +106,7 @@ Partial Public Class element '							element
 			End Select
 		ElseIf Me.type = 3 Then
 			ph = PhaseLabelL1(Me, False) & "," & PhaseLabelL2(Me, False) & "," & PhaseLabelL3(Me, False)
-			If GlobalData.ColorScheme = GlobalData.ColorSchemeENUM.IEC Then
+			If GlobalData.ColorScheme = EnumColorScheme.BrownBlackGray Then
 				ph_col = "BrBlGr"
 			Else
 				ph_col = "RYB"
@@ -116,7 +116,7 @@ Partial Public Class element '							element
 				ph_col = ""
 				If Me._TwoPhaseType.Contains("1") Then
 					ph &= PhaseLabelL1(Me, False)
-					If GlobalData.ColorScheme = GlobalData.ColorSchemeENUM.IEC Then
+					If GlobalData.ColorScheme = EnumColorScheme.BrownBlackGray Then
 						ph_col &= "Br"
 					Else
 						ph_col &= "R"
@@ -125,7 +125,7 @@ Partial Public Class element '							element
 				If Me._TwoPhaseType.Contains("2") Then
 					If ph.Length > 0 Then ph &= ","
 					ph &= PhaseLabelL2(Me, False)
-					If GlobalData.ColorScheme = GlobalData.ColorSchemeENUM.IEC Then
+					If GlobalData.ColorScheme = EnumColorScheme.BrownBlackGray Then
 						ph_col &= "Bl"
 					Else
 						ph_col &= "Y"
@@ -133,7 +133,7 @@ Partial Public Class element '							element
 				End If
 				If Me._TwoPhaseType.Contains("3") Then
 					ph &= "," & PhaseLabelL3(Me, False)
-					If GlobalData.ColorScheme = GlobalData.ColorSchemeENUM.IEC Then
+					If GlobalData.ColorScheme = EnumColorScheme.BrownBlackGray Then
 						ph_col &= "Gr"
 					Else
 						ph_col &= "B"

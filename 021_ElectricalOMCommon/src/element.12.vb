@@ -329,18 +329,18 @@ Partial Public Class element
         ' The order of checks matters: an RCBO first, then any CPD with an IDn setting, then a
         ' separate RCD. Nothing is stored when there is no earth-fault protection.
         If useCPD AndAlso DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.RCBO Then
-            TimeAmperesCurveEarth = New TimeAmparesCurve(DeviceInSC, Nothing, 1, 1, True, 1, Me, VADbehaviour:=False)
+            TimeAmperesCurveEarth = New TimeAmparesCurve(DeviceInSC, Nothing, 1, 1, True, 1, Me, Arc_Flash:=False)
         ElseIf useCPD AndAlso DeviceInSC.IDn_RCD(_DeviceSettings) > 0 Then
             'bi sources
-            TimeAmperesCurveEarth = New TimeAmparesCurve(DeviceInSC, _DeviceSettings, 1, 1, True, 1, Me, VADbehaviour:=False)
+            TimeAmperesCurveEarth = New TimeAmparesCurve(DeviceInSC, _DeviceSettings, 1, 1, True, 1, Me, Arc_Flash:=False)
         ElseIf useCPD AndAlso DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay AndAlso DeviceInSC.DeviceFamelyParent.DigitalRelay AndAlso DeviceInSC.IDn_RCD(_DeviceSettings) > 0 Then
             'must add protection for earth
-            TimeAmperesCurveEarth = New TimeAmparesCurve(DeviceInSC, _DeviceSettings, 1, 1, True, 1, Me, VADbehaviour:=False)
+            TimeAmperesCurveEarth = New TimeAmparesCurve(DeviceInSC, _DeviceSettings, 1, 1, True, 1, Me, Arc_Flash:=False)
         ElseIf use_rcd Then
             If DeviceInRCD.RCD_Adjustable Then
                 TimeAmperesCurveEarth = TimeAmparesCurve.getRCDAjustable(Me, False)
             Else
-                TimeAmperesCurveEarth = New TimeAmparesCurve(DeviceInRCD, Nothing, 1, 1, True, 1, Me, VADbehaviour:=False)
+                TimeAmperesCurveEarth = New TimeAmparesCurve(DeviceInRCD, Nothing, 1, 1, True, 1, Me, Arc_Flash:=False)
 
             End If
         Else
@@ -354,16 +354,16 @@ Partial Public Class element
     ''' </summary>
     Public Function getTimeAmperesCurveEarthWithVoltageStep(ByVal vstep As Double)
         If useCPD AndAlso DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.RCBO Then
-            Return (New TimeAmparesCurve(DeviceInSC, Nothing, 1, 1, True, vstep, Me, VADbehaviour:=False))
+            Return (New TimeAmparesCurve(DeviceInSC, Nothing, 1, 1, True, vstep, Me, Arc_Flash:=False))
         ElseIf useCPD AndAlso DeviceInSC.IDn_RCD(_DeviceSettings) > 0 Then
             'bi sources
-            Return (New TimeAmparesCurve(DeviceInSC, _DeviceSettings, 1, 1, True, vstep, Me, VADbehaviour:=False))
+            Return (New TimeAmparesCurve(DeviceInSC, _DeviceSettings, 1, 1, True, vstep, Me, Arc_Flash:=False))
         ElseIf use_rcd Then
             If DeviceInRCD.RCD_Adjustable Then
                 Return (TimeAmparesCurve.getRCDAjustable(Me, False, vstep))
 
             Else
-                Return (New TimeAmparesCurve(DeviceInRCD, Nothing, 1, 1, True, vstep, Me, VADbehaviour:=False))
+                Return (New TimeAmparesCurve(DeviceInRCD, Nothing, 1, 1, True, vstep, Me, Arc_Flash:=False))
             End If
         Else
             'no earth curve - raipe clearance effect on total selectivity

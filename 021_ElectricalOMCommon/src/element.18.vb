@@ -253,12 +253,12 @@ Partial Public Class element
                 voldropisText = "Public supply other uses:"
                 ' Only final circuits in the lighting category get the lighting label. Boards
                 ' keep the other-uses label.
-                If element.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.EnumFinalCircuitCategory.Lighting Then
+                If element.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                     voldropisText = "Public supply lighting:"
                 End If
             ElseIf supply.VoltDropSetting = 1 Then 'private supply 
                 voldropisText = "Private supply other uses:"
-                If element.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.EnumFinalCircuitCategory.Lighting Then
+                If element.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                     voldropisText = "Private supply lighting:"
                 End If
             Else

@@ -8,7 +8,7 @@ Partial Public Class element
 
     Public Sub New(_cp As element, e As Integer)
         ' This is an exact type test, so a subclass passed as _cp is not mirrored.
-        If _cp.GetType() Is GetType(element) Then
+        If _cp IsNot Nothing AndAlso _cp.GetType() Is GetType(element) Then
             _mirror(CType(_cp, TreeNode))
         End If
     End Sub
@@ -69,7 +69,7 @@ Partial Public Class element
                             ' The undo item and the label change sit between begin and end so they
                             ' form one undo step. When main is Nothing, nothing is changed or
                             ' recorded.
-                            CType(TreeView, Tree.TreeView)._RaiseNeedsBeginUndo("LabelHeight", , undo_id)
+                            CType(TreeView, Tree.TreeView)._RaiseNeedsBeginUndo("LabelHeight", False, undo_id)
                             _add_undo_item(New ProperyUndoAction(Me, NameOf(LabelHeight), old_label_height))
                             ParentForSchedules.Tag._update_spare_label(Tag, value)
                             CType(TreeView, Tree.TreeView)._RaiseNeedsEndUndo(undo_id)
@@ -86,7 +86,7 @@ Partial Public Class element
                 Dim main = ___main
                 If Not main Is Nothing Then
                     Dim undo_id As Integer
-                    CType(TreeView, Tree.TreeView)._RaiseNeedsBeginUndo("LabelHeight", , undo_id)
+                    CType(TreeView, Tree.TreeView)._RaiseNeedsBeginUndo("LabelHeight", False, undo_id)
                     _add_undo_item(New ProperyUndoAction(Me, NameOf(LabelHeight), old_label_height))
                     Tag.Internal.ActiveFigureForLabelHeight._label_one.Height = value
                     Tag.Internal.ActiveFigureForLabelHeight._label_one.Update()

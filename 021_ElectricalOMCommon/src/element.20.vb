@@ -383,9 +383,9 @@ Partial Public Class element
                 ir = inlt
             Else
                 If lang = "_en" Then
-                    ir = element.DeviceInSC.get_RatingForReport(element.DeviceSettings) & " (Set to " & myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2) & "Α)"
+                    ir = element.DeviceInSC.RatingForReport(element.DeviceSettings) & " (Set to " & myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2) & "Α)"
                 Else
-                    ir = element.DeviceInSC.get_RatingForReport(element.DeviceSettings) & " (Ρύθμιση " & myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2) & "Α)"
+                    ir = element.DeviceInSC.RatingForReport(element.DeviceSettings) & " (Ρύθμιση " & myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2) & "Α)"
                 End If
             End If
         Else
@@ -397,7 +397,7 @@ Partial Public Class element
             ir = element.ParallelProtection & "x" & Math.Round(inlt / element.ParallelProtection) & " = " & ir
         End If
         If TypeOf element Is db AndAlso CType(element, db).OverloadAtEndPoint AndAlso CType(element, db).useIncomerSC Then
-            descr = descr & " " & element.DeviceInSC.get_RatingForReport(element.DeviceSettings)
+            descr = descr & " " & element.DeviceInSC.RatingForReport(element.DeviceSettings)
             descr = descr & ASNZS_References.RegRef("A | *Reg 433.2.2 for overload protection is applied")
         Else
             descr = descr & " | Rating(A): " & ir
@@ -417,7 +417,7 @@ Partial Public Class element
         Dim element As element = Me
         ' A circuit counts as RCD protected with a separate RCD, or with a CPD whose residual
         ' rating is above zero.
-        Return element IsNot Nothing AndAlso (element.use_rcd OrElse (element.useCPD AndAlso element.DeviceInSC.get_IDn_RCD(element.DeviceSettings) > 0))
+        Return element IsNot Nothing AndAlso (element.use_rcd OrElse (element.useCPD AndAlso element.DeviceInSC.IDn_RCD(element.DeviceSettings) > 0))
     End Function
 
     Public Function RCDTypeForUKForms() As String
@@ -464,7 +464,7 @@ Partial Public Class element
             If use_rcd Then
                 Return IDn_RCD
             Else
-                Return DeviceInSC.get_IDn_RCD(DeviceSettings)
+                Return DeviceInSC.IDn_RCD(DeviceSettings)
             End If
         End If
         ' Non-RCD circuits return maForUKForms here instead of "N/A".

@@ -45,6 +45,8 @@ Partial Public Class element
         MankupAndCableID
         <Description("Cable ID and Make-up")>
         CableIDAndMankup
+        Mankup = Makeup
+        MakeupOnly_ShortSize = 4
     End Enum
     Public Enum EnumPhaseForSwitchBoard
         <Description("L1")> L1

@@ -442,6 +442,16 @@ Partial Public Class element
    Public CumInS As Integer
 
    Public PDHide As Boolean
+   ' Incomer device IDs and labels; only boards (db) set them.
+   Public PDInID As String
+   Public PDInIDUse As Boolean
+   Public PDInCustomUse As Boolean
+   Public PDInCustom As String
+   Public PDInHide As Boolean
+   Public EFInID As String
+   Public EFInIDUse As Boolean
+   Public EFInCustomUse As Boolean
+   Public EFInCustom As String
 
 
    Public EFID As String

@@ -246,7 +246,7 @@ Partial Public Class pdselector2
     ''' <summary>
     ''' ReadOnly fixes only which list this field refers to. Entries can still be added and removed.
     ''' </summary>
-    Private ReadOnly SearchLockedControls As New List(Of KeyValuePair(Of Control, Boolean))
+    Private ReadOnly SearchLockedControls As New List(Of KeyValuePair(Of System.Windows.Forms.Control, Boolean))
 
     ''' <summary>
     ''' EM_SETMARGINS is the Win32 edit-control message for setting text margins, and EC_RIGHTMARGIN

@@ -471,7 +471,7 @@ Partial Public Class supply
             ' A parallel source is dropped from the saved list only when it has a Tag and that Tag
             ' object is deleted or disposed. Entries whose Tag is Nothing are kept, and so is this
             ' supply itself, without looking at its Tag.
-            For Each s1 In s._ParallelNonIndenticalSourcesSave
+            For Each s1 As supply In s._ParallelNonIndenticalSourcesSave
                 If s1 IsNot s Then
                     If s1.Tag IsNot Nothing Then
                         Dim s2 = s1.Tag
@@ -485,7 +485,7 @@ Partial Public Class supply
             ' The entries to drop are collected first and removed after the loop. Removing from
             ' _ParallelNonIndenticalSourcesSave while the For Each walks it would throw
             ' InvalidOperationException.
-            For Each s1 In toDe
+            For Each s1 As supply In toDe
                 s._ParallelNonIndenticalSourcesSave.Remove(s1)
             Next
 
@@ -498,7 +498,7 @@ Partial Public Class supply
         If s.ParallelSources IsNot Nothing Then
             s._ParallelSourcesSave = New List(Of supply)(s.ParallelSources.ToArray())
             Dim toDe As New List(Of supply)
-            For Each s1 In s._ParallelSourcesSave
+            For Each s1 As supply In s._ParallelSourcesSave
                 If s1 IsNot s Then
                     If s1.Tag IsNot Nothing Then
                         Dim s2 = s1.Tag
@@ -509,7 +509,7 @@ Partial Public Class supply
                 End If
             Next
 
-            For Each s1 In toDe
+            For Each s1 As supply In toDe
                 s._ParallelSourcesSave.Remove(s1)
             Next
 

@@ -1,4 +1,4 @@
-Imports DrawingCommands
+Imports ElectricalOMCommon.DrawingCommands
 Imports System.Reflection
 Imports ElectricalOMCommon.Operations.CustomAttributes
 

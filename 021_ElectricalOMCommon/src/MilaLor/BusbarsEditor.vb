@@ -1,24 +1,9 @@
 Imports ElectricalOMCommon
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class BusbarsEditor
     Inherits Form
 
-    ''' <summary>
-    ''' Declared without a type, so this is Object and every use is late-bound. The TypeOf checks in
-    ''' the handlers decide whether a rating (BusbarBinder) or a family (BusbarFamelyBinder) is
-    ''' being edited.
-    ''' </summary>
-    Private Binder
 
-    Friend WithEvents TreeView1 As TreeView
-    Friend WithEvents NumericUpDownRLive20 As NumericUpDown
-    Friend WithEvents NumericUpDownI2t As NumericUpDown
-    Friend WithEvents NumericUpDownrRSteelCasingCPC20 As NumericUpDown
-    Friend WithEvents NumericUpDownXVoltageDrop As NumericUpDown
-    Friend WithEvents NumericUpDownIscAt1sec As NumericUpDown
-    Friend WithEvents NumericUpDownrXSteelCasingCPC20 As NumericUpDown
-    Friend WithEvents NumericUpDownWithStandTime As NumericUpDown
-    Friend WithEvents NumericUpDownNeutralMultiplier As NumericUpDown
 
     ''' <summary>
     ''' Only this handler and the given-temperature handler call SetCalcs, so derived values refresh

@@ -12,9 +12,8 @@ Imports MiviTro.Professional.vdPrimaries
 Imports MiviTro.Professional.Constants
 Imports MiviTro.Professional.Utilities
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class CurveViewer
-    Inherits System.Windows.Forms.UserControl
 
     ''' <summary>
     ''' Yields the cable and protective-conductor lines in a fixed order (cable, cpc, cpcsep,
@@ -37,7 +36,7 @@ Partial Public Class CurveViewer
 
         ' Snap targets exist only while both the curve type and the active view are the
         ' maximum-current curve. Otherwise nothing is yielded.
-        If CurveType = EnumCurveType.MaxCurve AndAlso ActiveCurveType = EnumCurveType.MaxCurve Then
+        If CurveType = CurveInstance.EnumCurveTypes.TimeAmps AndAlso ActiveCurveType = CurveInstance.EnumCurveTypes.TimeAmps Then
             For Each el In CableLinesDrawn()
                 ' Hidden lines are not snap targets.
                 If el.line.visibility = MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum.Visible Then
@@ -56,7 +55,7 @@ Partial Public Class CurveViewer
 
         ' This uses the same gate as the snap curves, so damage curves are listed only in the
         ' maximum-current view.
-        If CurveType = EnumCurveType.MaxCurve AndAlso ActiveCurveType = EnumCurveType.MaxCurve Then
+        If CurveType = CurveInstance.EnumCurveTypes.TimeAmps AndAlso ActiveCurveType = CurveInstance.EnumCurveTypes.TimeAmps Then
             For Each fig In _txDamageLines
                 If IsShownCurve(fig) Then
 

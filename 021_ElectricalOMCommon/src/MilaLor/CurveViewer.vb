@@ -23,73 +23,36 @@ Imports MathNet.Numerics
 Imports System.Collections.Generic
 Imports System.Drawing
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class CurveViewer
-    Inherits UserControl
-
-    Public StandAlone As Boolean
 
 
-    Friend pdselector As pdselector2
 
-    Public PDSettings As PDSettings
-    Public MotorCurve As TimeAmparesCurve
-    Public OverloadCurve As TimeAmparesCurve
 
-    Public plotFaultLevel As Double
 
-    Private _overload_uncut As TimeAmparesCurve
 
-    Private _overload_fallback As TimeAmparesCurve
 
-    Private _overload_cut_vertices As MiviTro.Geometry.Vertexes
 
-    Private _overload_band As vdPolyline
 
-    ' Use ActiveCurveType paramter for drawing Curve Instances
-    Private ActiveCurveType As curveInstance.EnumCurveTypes
-    Friend None As Boolean
 
-    Friend NextColorIndex As Integer
-    Friend Colors As List(Of ColorInfo)
 
-    Private WithEvents _ActiveDoc As vdDocument
-    Private _IsInit As Boolean
 
-    Friend SelectedElement As Object
 
-    Public SelectedCircuit As element
-    Public SelectedSupply As supply
 
-    Public DevsNo As Integer
-    Public ActiveDevs As List(Of Object)
-    Private SelectivityItemsToDraw As List(Of SelectivityItem)
-    Friend IarcMVMax As vdLine
 
-    Private SYSTEM_SEPARATOR As String
-    Private REPLACE_SEPARATOR As String
-    Private _PDViewer As PDViewer
-    Friend HeightP As Double
-    Friend WidthP As Double
-    Friend minY As Double
-    Friend minX As Double
-    Friend maxY As Double
-    Friend maxX As Double
-    Private logScale As LogarithmicScale
-    Public CurveType As CurveViewer.curveInstance.EnumCurveTypes
-    Public l_ol As vdLine
-    Public l_ol_txt As vdText
-    Public GMPoint As gPoint
 
-    Public _higlightDeviceLegend As LegendShape
 
-    Private Const ManualLegendIndent As Double = 10
-    Private Const DeltaTHead As Double = 1.5
 
-    Friend WithEvents BaseControl As MiviTroBaseControl
+
     Public Property ActiveDevice As CurveInstance
+        Get
+            Return _ActiveDevice
+        End Get
+        Set(value As CurveInstance)
+            _ActiveDevice = value
+        End Set
+    End Property
 
-    Public ReadOnly Property CurveInstances As List(Of CurveInstance)
 
     ''' <summary>
     ''' Replaces the overload curve with the relay curve cut at the device band, or with the uncut curve when no band is available.
@@ -274,7 +237,7 @@ Partial Public Class CurveViewer
             If Me.None = False OrElse Me.StandAlone Then
                 Me.None = True
                 CreateAxis(ct)
-                If Not MilaLor.GlobalData.ReportGenerating AndAlso Not Me.StandAlone Then MessageBox.Show("Curve not available", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                If Not ElectricalOMCommon.GlobalData.ReportGenerating AndAlso Not Me.StandAlone Then MessageBox.Show("Curve not available", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
             ' Without anything to trace, the study type combo is always reset to its first entry.
             Me._PDViewer.ToolStripComboBoxStudyType.SelectedIndex = 0

@@ -1,44 +1,14 @@
 Imports ElectricalOMCommon
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class DeviceIn
 
-    Private _BiDir As Boolean
 
-    Private _Rating As Double
-    Private _Icu240 As Double
-    Private _Ics240 As Double
-    Private _Icu415 As Double
-    Private _Ics415 As Double
-    Private _Icu240DC As Double
-    Private _Ics240DC As Double
-    Private _Icu415DC As Double
-    Private _Ics415DC As Double
 
-    Private _Description As String
 
-    Private _BreakingCapacityPoints As List(Of BreakingCapacityPoint)
-    Private _BreakingCapacityPointsDC As List(Of BreakingCapacityPoint)
 
-    Private _Id As String
-    Public Const GenericASNZSManufacturer As String = "Generic (AS-NZS)"
 
-    <NonSerialized()>
-    Private _IsGeneric As Integer
 
-    Private _SymbolName As String
-    Private _TrUseLabelsFromOneToFinalValue As Boolean
-    Private _TrippingFactorMax As Double
-    Private _TrippingFactorMin As Double
-    Private _TrLableListIndex As Integer
-    Private _TrSlope As Double
-    Private _MaxCurrent As Double
-    Private _MinCurrent As Double
 
-    Private _LetThroughPoints As List(Of CurvePoint)
-    Private _CurrentLimitingPoints As List(Of CurvePoint)
-    Private _CurveMaxPoints As List(Of CurvePoint)
-    Private _CurveMinPoints As List(Of CurvePoint)
-    Private _CurveRCDMaxPoints As List(Of CurvePoint)
 
     ''' <summary>
     ''' Builds the device label for drawings and reports. An arc-flash result or a hidden

@@ -1,7 +1,7 @@
 Imports ElectricalOMCommon
-Imports MilaLor.Tree
+Imports ElectricalOMCommon.Tree
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class element
     Inherits TreeNode
     Implements System.Runtime.Serialization.ISerializable
@@ -104,7 +104,7 @@ Partial Public Class element
         If TypeOf Me Is db Then
             ' A db needs a cable and three-phase supply. Final circuits are excluded when set to
             ' TP.
-            Return UseCableCheck() AndAlso CType(Me, db).PhaseType = StandardClasses.PhaseTypeENUM.EnumPhaseType.Three
+            Return UseCableCheck() AndAlso CType(Me, db).PhaseType = db.EnumPhaseType.three
         ElseIf TypeOf Me Is spare Then
             Return False
         ElseIf Not SPD AndAlso kind = "1000" Then
@@ -496,7 +496,7 @@ Partial Public Class element
             If this.TreeNodeType = EnumTreeNodeType.DB Then
                 n = getNumberOfCablesForConduit(this.useParallelCables, this.ParallelCables, CType(this, db).UseChangedNeutral, 1, this.CPC_Installation, this.type, this.cable_core, this.CableActualCode, Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TPN, this.Name, this.install_method_code.Split("/")(0), False, CType(this, db).PhaseType, False, this.EC, 1, cables(this.cable).ContainsKey("vfd_cable") OrElse cables(this.cable).ContainsKey("mining_cable_4c"), If(this._ductsConfig = 0, 0, this._ducts))
             Else
-                n = getNumberOfCablesForConduit(this.useParallelCables, this.ParallelCables, this.UseChangedNeutral, 1, this.CPC_Installation, this.type, this.cable_core, this.CableActualCode, this.TypeElement.ThreePhaseSetting, this.Name, this.install_method_code.Split("/")(0), False, StandardClasses.PhaseTypeENUM.EnumPhaseType.Three, False, this.EC, 1, cables(this.cable).ContainsKey("vfd_cable") OrElse cables(this.cable).ContainsKey("mining_cable_4c"), If(this._ductsConfig = 0, 0, this._ducts))
+                n = getNumberOfCablesForConduit(this.useParallelCables, this.ParallelCables, this.UseChangedNeutral, 1, this.CPC_Installation, this.type, this.cable_core, this.CableActualCode, this.TypeElement.ThreePhaseSetting, this.Name, this.install_method_code.Split("/")(0), False, db.EnumPhaseType.three, False, this.EC, 1, cables(this.cable).ContainsKey("vfd_cable") OrElse cables(this.cable).ContainsKey("mining_cable_4c"), If(this._ductsConfig = 0, 0, this._ducts))
             End If
             ' Only the first count is reported, e.g. "4C".
             Return n(0) & "C"

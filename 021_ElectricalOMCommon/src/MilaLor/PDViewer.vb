@@ -7,42 +7,11 @@ Imports MiviTro.Professional.vdFigures
 Imports MiviTro.Professional.vdObjects
 Imports MiviTro.Professional.vdPrimaries
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class PDViewer
     Inherits System.Windows.Forms.UserControl
 
-    ''' <summary>
-    ''' A Form host is closed with OK on save. Any other Control host must expose Save(), which is
-    ''' called late-bound.
-    ''' </summary>
-    Public _Parent As Object
-    ''' <summary>
-    ''' Late-bound main window. It must expose Reportview1 and DiscriminationStudyControl1. Printing
-    ''' is skipped when it is Nothing.
-    ''' </summary>
-    Public _main As Object
-    Private isLoad As Boolean
-    ''' <summary>
-    ''' User-selected study type (0=Discrimination, 1=Letthrough, 2=Current Limiting)
-    ''' </summary>
-    Private _studyTypeChosen As Integer
-    ''' <summary>
-    ''' True when the study type changed from a circuit open/load, not a user click.
-    ''' </summary>
-    Private _studyTypeFromCircuit As Boolean
 
-    Friend WithEvents ToolStripButtonSettingGripsVisible As System.Windows.Forms.ToolStripButton
-    Public WithEvents PdSettings1 As MilaLor.PDSettings
-    Public WithEvents CurveViewer1 As MilaLor.CurveViewer
-    Friend WithEvents ToolStripButtonShowMinIsc As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButtonShowMaxIsc As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ToolStripButtonShowIef As System.Windows.Forms.ToolStripButton
-    Public WithEvents ToolStripComboBoxStudyType As System.Windows.Forms.ToolStripComboBox
-    Public WithEvents ToolStripComboBoxCurves As System.Windows.Forms.ToolStripComboBox
-    Friend WithEvents ToolStripButtonShowIb As System.Windows.Forms.ToolStripButton
-    Friend WithEvents zoomWindowBtn As System.Windows.Forms.Button
-    Public WithEvents zoomAllBtn As System.Windows.Forms.Button
-    Friend WithEvents PanBtn As System.Windows.Forms.Button
 
 #Region "Validation"
     ''' <summary>

@@ -4,7 +4,7 @@ Imports System.Runtime.Serialization
 Imports MiviTro.Geometry
 Imports MiviTro.Professional.vdFigures
 Imports MiviTro.Professional.vdObjects
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class db
     Inherits element
     Implements ISerializable
@@ -43,7 +43,7 @@ Partial Public Class db
             ' End times below 0.01 s are raised to 0.01 s, which is the first point of the curve.
             Dim endT As Double = Math.Max(p.EndTime, 0.01)
             tSet.Add(endT)
-            If p.Decay <> InrushContribution.DecayCurve.None AndAlso endT > 0.01 Then
+            If p.Decay <> InrushDecay.None AndAlso endT > 0.01 Then
                 If p.Duration > 0.01 Then tSet.Add(p.Duration)
                 ' About 12 log-spaced points per decade between 0.01 s and the end time, and never
                 ' fewer than 2 segments. Example: endT 1 s gives log10(100) = 2, so 24 segments
@@ -56,10 +56,10 @@ Partial Public Class db
         Next
         ' pkT is the latest time in the set, not the time of highest current.
         Dim pkT As Double = tSet.Max
-        Dim curveAt As Func(Of Double, Boolean, Double) = Function(t As Double, after As Boolean) base + starting.Sum(Function(p) p.getCurrent(t, after))
+        Dim curveAt As Func(Of Double, Boolean, Double) = Function(t As Double, after As Boolean) base + starting.Sum(Function(p) p.CurrentAt(t, after))
         Dim tac As New TimeAmparesCurve With {.Key = getGUID(False), .HasSettings = False, .Earth = False, .IsMotor = True, .IsRelay = False, .Description = "Cumulative inrush", .MaxCurve = New List(Of CurvePoint)}
         Dim pkIndex As Integer = -1
-        For Each t In tSet
+        For Each t As Double In tSet
             Dim iAt As Double = curveAt(t, False)
             Dim iAfter As Double = curveAt(t, True)
             tac.MaxCurve.Add(New CurvePoint(iAt, t))

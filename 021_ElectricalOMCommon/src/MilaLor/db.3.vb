@@ -1,8 +1,8 @@
 Imports ElectricalOMCommon
-Imports MilaLor.DeviceIn
-Imports MilaLor.Electrical2OMeditionFunctions
+Imports ElectricalOMCommon.DeviceIn
+Imports ElectricalOMCommon.Electrical2OMeditionFunctions
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class db
     Inherits element
     ''' <summary>
@@ -10,7 +10,7 @@ Partial Public Class db
     ''' this db's own fields. Those are the unqualified names, while n. members belong to the
     ''' supply, whose limit fields are overwritten here.
     ''' </summary>
-    Public Sub InitMainDBForCalcs_NEW(n As MilaLor.supply)
+    Public Sub InitMainDBForCalcs_NEW(n As ElectricalOMCommon.supply)
 
         Me.SupplyConnection = n.SupplyConnection
         ' Cleared on each run before the limits are recomputed.
@@ -517,7 +517,7 @@ Partial Public Class db
         'for inverters exceptionally the Ik Cptr is the Inn of the protective device
         If Not useCPD AndAlso Not CheckCPDSameasIncomer() Then
             'take first hop upstream and find if its parent node has an active cpd
-            Dim parent_node_for_schedules As MilaLor.Tree.TreeNode = ParentForSchedules()
+            Dim parent_node_for_schedules As ElectricalOMCommon.Tree.TreeNode = ParentForSchedules()
             ' Climbing upstream happens only without a CPD and when the incomer is not taken as
             ' the CPD.
             If parent_node_for_schedules IsNot Nothing Then

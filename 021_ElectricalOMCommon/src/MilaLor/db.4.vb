@@ -1,77 +1,19 @@
 Imports ElectricalOMCommon
 Imports System.Runtime.Serialization
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class db
     Inherits element
     Implements ISerializable
 
     Partial Public Class nec_loads
-        ''' <summary>
-        ''' Amps
-        ''' </summary>
-        Public _P_load_br As Single()
-        ''' <summary>
-        ''' Amps
-        ''' </summary>
-        Public _P_load_bl As Single()
-        ''' <summary>
-        ''' Amps
-        ''' </summary>
-        Public _P_load_gr As Single()
-
-        ''' <summary>
-        ''' Amps
-        ''' </summary>
-        Public _P_load_br_sp() As Single
-        ''' <summary>
-        ''' Amps
-        ''' </summary>
-        Public _P_load_bl_sp() As Single
-        ''' <summary>
-        ''' Amps
-        ''' </summary>
-        Public _P_load_gr_sp() As Single
 
 
-        ''' <summary>
-        ''' not diversified
-        ''' </summary>
-        Public _P_load_l1() As Single
 
-        ''' <summary>
-        ''' not diversified
-        ''' </summary>
-        Public _P_load_l2() As Single
-        ''' <summary>
-        ''' not diversified
-        ''' </summary>
-        Public _P_load_l3() As Single
 
-        ''' <summary>
-        ''' Line-to-line diversified loads. Here and in every set, index 0 is the real part and
-        ''' index 1 the imaginary part. AddLoad routes the L1 input to brbl, L2 to blgr and L3 to
-        ''' brgr, just as br, bl and gr hold L1, L2 and L3.
-        ''' </summary>
-        Public _P_load_brbl() As Single
-        Public _P_load_blgr() As Single
-        Public _P_load_brgr() As Single
 
-        ''' <summary>
-        ''' Line-to-line spare loads, with the same pairing and layout as the diversified ones
-        ''' above.
-        ''' </summary>
-        Public _P_load_brbl_sp() As Single
-        Public _P_load_blgr_sp() As Single
-        Public _P_load_brgr_sp() As Single
 
-        ''' <summary>
-        ''' Line-to-line loads that are not diversified. The L1 input goes to l1l2, L2 to l2l3 and
-        ''' L3 to l1l3.
-        ''' </summary>
-        Public _P_load_l1l2() As Single
-        Public _P_load_l2l3() As Single
-        Public _P_load_l1l3() As Single
+
 
         ''' <summary>
         ''' Bring balanced 3phase load to L1-L2-L3 balanced load for 1ph UPS calcs

@@ -2,15 +2,15 @@ Imports ElectricalOMCommon
 Imports System.ComponentModel
 Imports System.IO
 Imports System.Runtime.Serialization
-Imports MilaLor.db.nec_loads
-Imports MilaLor.db.ParallelTiePath
-Imports MilaLor.element
+Imports ElectricalOMCommon.db.nec_loads
+Imports ElectricalOMCommon.db.ParallelTiePath
+Imports ElectricalOMCommon.element
 Imports MathNet.Numerics
 Imports MathNet.Numerics.Distributions
 Imports MathNet.Numerics.LinearAlgebra
 Imports MathNet.Numerics.LinearAlgebra.Complex32.Solvers
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class db
     Inherits element
     Implements ISerializable
@@ -85,6 +85,7 @@ Partial Public Class db
             diversified
             spare
             all
+            [Single]
         End Enum
     End Class
 
@@ -135,6 +136,7 @@ Partial Public Class db
         ''' and must be added here too.
         ''' </summary>
         All = 15
+        None = 0
     End Enum
 
     Public Enum EnumLoadTypeInDB

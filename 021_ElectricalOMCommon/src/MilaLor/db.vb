@@ -1,9 +1,9 @@
 Imports ElectricalOMCommon
 Imports System.ComponentModel
 Imports System.Runtime.Serialization
-Imports MilaLor.NorneToreditionFunctions
+Imports ElectricalOMCommon.NorneToreditionFunctions
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 <Serializable()>
 Partial Public Class db
     Inherits element
@@ -51,13 +51,11 @@ Partial Public Class db
     Public CoupledMainDBForParallel As db
     Protected _bus_bar_trunking_system As Boolean
     Protected _bus_bar_trunking_section As Boolean
-    Public IsMainDb As Boolean
     Public Shared SaveCounter As Integer
     Private _predefwaystmp As PredefinedWays
     Private __Highway_tmp As Boolean
     <NonSerialized> Public NewForMENDefault As Boolean
     Public DrawingNo As String
-    Public PremisesSettings As PremisesSettings
     Public ReportUnChecked As Boolean
     Public EarthSys As EnumEarthSys
     Private _L1onTop As Boolean
@@ -72,12 +70,10 @@ Partial Public Class db
     Private _IsTails As Boolean
     Public OriginPoint As Boolean
     Public DefineVD As Boolean
-    Public UnknownNet As Boolean
     Public ZeMeasured As Double
     Public Mounting As String
     Public IPRating As String
     Public Classification As String
-    Public BoardRating As String
     Public BoardInAtype As Integer
     Public BoardCLS As Double
     Public BoardFaultLevel As String
@@ -85,7 +81,6 @@ Partial Public Class db
     Public Use_UPS_pf As Boolean
     Public UPS_pf As Double
     Public UPS_CapacitorCharging As Boolean
-    Public UPS_R As Double
     Public UPS_Eff As Double
     Public UPS_Harmonics_Per As Double
     Public UPS_Charging_Current As Double
@@ -107,13 +102,10 @@ Partial Public Class db
     Public FromSource_vold_rise_L3_per As Double
     Public max_element_vold_drop As Double
     Public db_count As Integer
-    Public vold_drop_percentage As Double
     Public VDUserLights As Double
-    Public loads As Hashtable
     Public final_vold_drop As Double
     Public IsBalanced As Boolean
     Public AutoDiversityOnSubCircuits As Boolean
-    Public _isSwitchBoard As Boolean
     <NonSerialized> Public _copied_ties As List(Of CopiedTie)
     Public Shared _serialize_copied_couplings As Boolean
     <NonSerialized> Public _copied_coupled_sections As List(Of CopiedCoupledSection)
@@ -131,9 +123,6 @@ Partial Public Class db
     <NonSerialized> Public _copied_from_node As db
     <NonSerialized> Private _kept_auto_spare As spare
     Public _SpaceRows As List(Of SpaceRow)
-    Public DF_L1 As Double
-    Public DF_L2 As Double
-    Public DF_L3 As Double
     Public PreDefineLoad_L1 As Double
     Public PreDefineLoad_L2 As Double
     Public PreDefineLoad_L3 As Double
@@ -141,7 +130,6 @@ Partial Public Class db
     Public PreDefinePF_L2 As Double
     Public PreDefinePF_L3 As Double
     Public PreDefineLoad_TmpForPhPh As Double
-    Public useDForPreDefineLoad As Integer
     Public IsolatedLocalEarth As Boolean
     Public UseLocalEarth As Boolean
     Public LocalRe As Double
@@ -149,16 +137,12 @@ Partial Public Class db
     Public LocalRother As Double
     Public LocalXother As Double
     Public _use_isolating_switch As Boolean
-    Public _isolating_switch_ampare As Double
     Public isolating_switch_type As String
     Public _useIncomerSPD As Boolean
     Public _GEMCReader As CyriRo.GEMCMaster.GEMCMeter
     <NonSerialized> Public _DeviceInIncomerSCTmp As DeviceIn
-    Public StopRaiseCPDIncomer As Boolean
-    Public RaiseCPDRequiredIncomer As Boolean
     Public StopRaiseEarthIncomer As Boolean
     Public RaiseEarthRequiredIncomer As Boolean
-    Public _DeviceSettingsIncomer As List(Of DeviceIn.DeviceSettingContainer)
     Public _useIncomerSC As Boolean
     Public _useIncomerEarth As Boolean
     Public IncomerInn As Double
@@ -169,8 +153,6 @@ Partial Public Class db
     Public IncomerSCService_kA As Double
     Public IncomerReinforced_KA As Double
     Public _DC_Ikm_Incomer As Double
-    Public IncomersTimeAmperesCurve As TimeAmparesCurve
-    Public IncomersTimeAmperesCurveEarth As TimeAmparesCurve
     Public IncomersEarthDiscriminationIsOk As Integer
     Public IncomersSCDiscriminationIsOk As Boolean
     Public isSpare As Boolean
@@ -195,35 +177,18 @@ Partial Public Class db
     Public DBCloneName As String
     Public DBClone As db
     Public FinalCircuit As Boolean
-    Public StreetLight As Boolean
-    Public StreetPublic As Boolean
     Public Highway As Boolean
     Public LucyBlock As Boolean
-    Public Re_circuit_1ph As Double
-    Public Xe_circuit_1ph As Double
-    Public Re_circuit_1ph_min As Double
-    Public Re_circuit_1ph_max As Double
-    Public Xe_circuit_1ph_min As Double
-    Public Xe_circuit_1ph_max As Double
-    Public MaxIscPhPh As Double
-    Public MaxIsc1Ph As Double
-    Public MinIscPhPh As Double
-    Public MinIsc1Ph As Double
     Public _TransformerVDIncludeSource As Boolean
     Public _TransformerCTE As Boolean
     Public _TxSP As Boolean
     <NonSerialized> Public CableAs3W As Boolean
-    Public _TransformerIsolated As Boolean
-    Public _TransformerDC As Boolean
     Public _TransformerInverter As Boolean
     Public _TransformerVoltsPhase As Double
-    Public _TransformerKVA As Double
-    Public _TransformerZ_per As Double
     Public _TransformerCosf As Double
     Public _TransformerPF As Double
     Public _TransformerOutput As Boolean
     Public _TransformerIpf As Double
-    Public _TransformerDetails As Boolean
     Public _TransformerInrush As Double
     Public _TransformerInrushDuration As Double
     Public _TransformerConnection As Integer
@@ -237,7 +202,6 @@ Partial Public Class db
     Public _TxDamagePrimStar As Boolean
     Public _TxDamageFreq As Integer
     Public _TxTap As Double
-    Public _TxAutoCalc As Boolean
     Public SplitI_L1 As Double
     Public SplitI_L2 As Double
     Public SplitI_N As Double
@@ -257,7 +221,6 @@ Partial Public Class db
     Public Harmonics_L2 As Double
     Public Harmonics_L3 As Double
     Public Harmonic_total_per As Double
-    Public Harmonic_total_amps As Double
     Public Point_Load_L1 As myPoint
     Public Point_Load_L2 As myPoint
     Public Point_Load_L3 As myPoint
@@ -278,107 +241,36 @@ Partial Public Class db
     Public BusbarCPCMethod As Integer
     Public UseLimitedIncomer As Boolean
     Public ElementsMoreThanTwo As Boolean
-    Public SpareLoadPercentage As Double
-    Public _PhaseType As Integer
     Public _ParallelSwitchesSave As List(Of db)
-    Public _ParallelSwitches As List(Of db)
-    Public SkipCurveMultiplier As Boolean
     Public UPS_3Phto1Ph As Boolean
-    Public RectifierSettings As List(Of RectifierSetting)
     Public _ParallelRectifiers As Integer
     Public _UseDesignIBForRectifiers As Boolean
-    Public _RectifiersSeparateConnection As Boolean
     Public _RectifierCommonN As Boolean
     Public _RectifierLoad As Double
     Public _IbRectifierDownstream As Double
     Public _rcbo_type_incomer As String
     Public _AFDD_Incomer As Boolean
-    Public _BiDir_Incomer_NA As Boolean
     Public _BiDir_Incomer As Boolean
-    Public RectifierType As Integer
     Public TotalLengthToSupply_only_calcs As Double
     Public _CPDPolesIncomer As Integer
     Public RVT_ForceReplace As Boolean
     Public RVT_tmp_under_creation As Boolean
     Public ExcludeFromVELROTEC As Boolean
     Public _TMP_STAR_DELTA_CONNECTION As Boolean
-    Public eff_R1 As Double
-    Public eff_X1 As Double
-    Public MotorConnectionResults As Hashtable
     Public TotalEarthLeakageDownstream As Double
-    Public _P_load_br As Single()
-    Public _P_load_bl As Single()
-    Public _P_load_gr As Single()
-    Public _P_load_br_sp As Single()
-    Public _P_load_bl_sp As Single()
-    Public _P_load_gr_sp As Single()
-    Public _P_load_l1 As Single()
-    Public _P_load_l2 As Single()
-    Public _P_load_l3 As Single()
-    Public _P_load_brbl As Single()
-    Public _P_load_blgr As Single()
-    Public _P_load_brgr As Single()
-    Public _P_load_brbl_sp As Single()
-    Public _P_load_blgr_sp As Single()
-    Public _P_load_brgr_sp As Single()
-    Public _P_load_l1l2 As Single()
-    Public _P_load_l2l3 As Single()
-    Public _P_load_l1l3 As Single()
     Public nec_total_load As Double
-    Public nec_load_cont As nec_loads
-    Public nec_load_noncont As nec_loads
-    Public nec_load_cont_spaces As nec_loads
-    Public nec_load_noncont_spaces As nec_loads
-    Public nec_load_cont_from_downstream As nec_loads
-    Public nec_load_noncont_from_downstream As nec_loads
-    Public _loads_need_init As Boolean
     Public Valvanix_DB_Schedule As Valvanix_DB_Schedule
     Public _Revisions As List(Of ProjectInfo.ProjectRevision)
-    Public InactiveParent As Tree.TreeNode
-    Public MergeWithDownstream As Boolean
-    Public TP_LOAD_Correction As Double
-    Public TP_LOAD_Correction_df As Double
-    Public TP_LOAD_Correction_sp As Double
-    Public TP_LOAD_Correction_from_downstream As Double
-    Public TP_LOAD_Correction_df_from_downstream As Double
-    Public TP_LOAD_Correction_sp_from_downstream As Double
-    <NonSerialized> Public ParallelTiePaths As List(Of ParallelTiePath)
-    Public ParallelDBsToCalc As Dictionary(Of db, supply)
-    Public Y_parallel As MathNet.Numerics.Complex32
-    Public Y_parallel_min As MathNet.Numerics.Complex32
-    Public Y_parallel_earth As MathNet.Numerics.Complex32
-    Public Y_parallel_1PH As MathNet.Numerics.Complex32
-    Public Y_parallel_1PH_min As MathNet.Numerics.Complex32
-    Public Y_parallel_phph_max As MathNet.Numerics.Complex32
     Public ParallelNonIdenticalSources As Dictionary(Of db, List(Of supply))
-    Public OverloadAtEndPoint As Boolean
-    Public FaultEndPoint As Boolean
     Public _tmp_disposeSelfForSectionFunctions As Boolean
-    Public TotalkWhYear As Double
     Public tmp_prev_ways_for_mobeom_sync As Integer
     Public Amps_Total_Valvanix As Double
     Public mc_tmp_pf As Double
-    Public PDInID As String
-    Public PDInIDUse As Boolean
-    Public PDInCustomUse As Boolean
-    Public PDInCustom As String
-    Public PDInHide As Boolean
-    Public EFInID As String
-    Public EFInIDUse As Boolean
-    Public EFInCustomUse As Boolean
-    Public EFInCustom As String
     Public ISOLID As String
     Public IsolIDUse As Boolean
     Public IsolCustomUse As Boolean
     Public IsolCustom As String
     Public NoSelIn As Boolean
-    Public MaxPVStringIsc_stc As Double
-    Public MaxPVStringIsc_stc_local As Double
-    Public NoOfPVStrings As Integer
-    Public NoOfPVStringsNonProtected As Integer
-    Public NoOfLocalPVStrings As Integer
-    Public PV_IMOD_MAX As Double
-    Public IscMax_1String As Double
     Public NoDownDiv As Boolean
     Public _HideDBLabel As Boolean
     Public BusbarSectionDivLocal As Boolean
@@ -389,32 +281,8 @@ Partial Public Class db
     Public MotorEffectiveDF As Double
     Public _SplitLoadForParallel As Boolean
     Public _NonIdenticalParalleled As Boolean
-    Public InverterDesignCurrents_L1 As Double
-    Public InverterDesignCurrents_L2 As Double
-    Public InverterDesignCurrents_L3 As Double
-    Public InverterDesignCurrents_Eff As Double
-    Public InverterDesignCurrents_PF As Double
-    Public FCExportCurrents_L1 As Double
-    Public FCExportCurrents_L2 As Double
-    Public FCExportCurrents_L3 As Double
-    Public BESSChargeX_L1 As Double
-    Public BESSChargeX_L2 As Double
-    Public BESSChargeX_L3 As Double
-    Public BESSChargeY_L1 As Double
-    Public BESSChargeY_L2 As Double
-    Public BESSChargeY_L3 As Double
-    Private _renewables_taken_from As HashSet(Of Tree.TreeNode)
-    Public BESSRatingKVA_L1 As Double
-    Public BESSRatingKVA_L2 As Double
-    Public BESSRatingKVA_L3 As Double
-    Public BESSExportCurrents_L1 As Double
-    Public BESSExportCurrents_L2 As Double
-    Public BESSExportCurrents_L3 As Double
     Public _tmp_is_main_db_not_protected As Boolean
     Public _tmp_pasted_couplers As List(Of db)
-    Public ___ReverseParalleledSwitches As Integer
-    Public ___ZePart2Completed As Boolean
-    Public ___DeviderForParallelSwitchesPerParent As Dictionary(Of Tree.TreeNode, Double)
     Public ___SkipJBMotorStarter As Boolean
     Public OpSeqFaultIncomer As Double
     Public UseDefManuf As Boolean
@@ -422,7 +290,6 @@ Partial Public Class db
     Public WarnDefManuf As Boolean
     Public BWCBent As Boolean
     Public CoupledSwitchboardLoadSourceDB As db
-    <NonSerialized> Public ASNZSDemand As ASNZS_MaxDemand.ASNZSDemandResult
     <NonSerialized> Public ASNZSDemandFactors As Double()
     Public _RCD_TYPE_FOR_COORDINATION As String
 
@@ -809,7 +676,7 @@ Partial Public Class db
         If el.MotorStartingCurrentM <= 1 OrElse el.MotorStartingCurentDuration < 0.01 Then Return EnumInrushKinds.None
         If el.TypeElement.IsMotor Then Return EnumInrushKinds.Motors
         If Not el.LEDSC Then Return EnumInrushKinds.None
-        If el.TypeElement.DiversityCategory = EnumLoadDiversity.CatLighting Then Return EnumInrushKinds.Lighting
+        If el.TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then Return EnumInrushKinds.Lighting
         Return EnumInrushKinds.OtherLoads
     End Function
 

@@ -1,41 +1,19 @@
 Imports ElectricalOMCommon
-Imports MilaLor.Elements
-Imports MilaLor.Data
+Imports ElectricalOMCommon.Elements
+Imports ElectricalOMCommon.Data
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class element
     Inherits Tree.TreeNode
 
-    Public _CableID As String
-    Public _HC As Boolean
-    Public _kind As String
-    Public _ArcCalc As ArcCalc
-    Public _ArcCalcLoadEnd As ArcCalc
 
-    Public DisableCableSymbolizationRaise As Boolean
-    Public RaiseCableSymbolizatioRequired As Boolean
 
-    Public cable As Integer
 
-    Public StopRaiseCPD As Boolean
-    Public RaiseCPDRequired As Boolean
 
-    Public TimeAmperesCurve As TimeAmparesCurve
-    Public TimeAmperesCurveEarth As TimeAmparesCurve
 
-    Public _useCPD As Boolean
 
-    Public InverterLoad As Boolean
 
-    Public _UseLengthAllowance As Boolean
-    Public _LengthAllowance As Double
 
-    Public _ShowWatts As Boolean
-    Public _ShowKVA As Boolean
-    Public _ShowIb As Boolean
-    Public _ShowPf As Boolean
-    Public _ShowLEV As Boolean
-    Public _ShowDIb As Boolean
 
     <System.ComponentModel.Browsable(True)>
     <System.ComponentModel.Category("Cable")>
@@ -387,7 +365,6 @@ Partial Public Class element
 
 #End Region
 
-    Private _DateModifiedMobileEOM As String
     Property DateModifiedMobileEOM() As String
         Get
             Return _DateModifiedMobileEOM
@@ -398,7 +375,6 @@ Partial Public Class element
         End Set
     End Property
 
-    Private _DateCreatedMobileEOM As String
     Property DateCreatedMobileEOM() As String
         Get
             Return _DateCreatedMobileEOM
@@ -421,7 +397,6 @@ Partial Public Class element
         End If
     End Function
 
-    Public _type As Integer
     Public Property type() As Integer
         Get
             Return _type
@@ -441,7 +416,6 @@ Partial Public Class element
             End If
         End Set
     End Property
-    Public __color As System.Drawing.Color
     Public Property _color() As System.Drawing.Color
         Get
             Return __color
@@ -455,7 +429,6 @@ Partial Public Class element
     End Property
 
 
-    Public _num As Integer
 
     Public Property num() As Integer
         Get
@@ -474,7 +447,6 @@ Partial Public Class element
         End Set
     End Property
 
-    Public _rcbo_type As String
 
     Public Property rcbo_type() As String
         Get
@@ -501,7 +473,6 @@ Partial Public Class element
         End Set
     End Property
 
-    Public _rcd_classification_type As String
 
     Public Property rcd_classification_type() As String
         Get
@@ -609,7 +580,6 @@ Partial Public Class element
     End Sub
 
 
-    Public _watt As Double
     Public Property watt() As Double
         Get
             Return _watt
@@ -630,7 +600,6 @@ Partial Public Class element
             End If
         End Set
     End Property
-    Public _pf As Double
     Public Property pf() As Double
         Get
             Return _pf
@@ -649,7 +618,6 @@ Partial Public Class element
             End If
         End Set
     End Property
-    Private _devices_available As Boolean
     Public Property DevicesAvailable() As Boolean
         Get
             Return _devices_available

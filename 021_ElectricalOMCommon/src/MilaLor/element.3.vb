@@ -1,17 +1,15 @@
 Imports ElectricalOMCommon
 Imports System.Runtime.Serialization
 Imports DeviceIn
-Imports MilaLor.Data
-Imports MilaLor.Tree
+Imports ElectricalOMCommon.Data
+Imports ElectricalOMCommon.Tree
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class element
     Inherits Tree.TreeNode
     Implements ISerializable
 
-    Public Key As String
 
-    Private _post_change_of_phase_contact_devices_available As Boolean
     ''' <summary>
     ''' No undo entry is recorded for this flag.
     ''' </summary>
@@ -23,7 +21,6 @@ Partial Public Class element
             _post_change_of_phase_contact_devices_available = value
         End Set
     End Property
-    Public _Lfire As Double
     Property Lfire As Double
         Get
             Return _Lfire
@@ -36,7 +33,6 @@ Partial Public Class element
             End If
         End Set
     End Property
-    Public _VDFireLimit As Double
     Property VDFireLimit As Double
         Get
             Return _VDFireLimit
@@ -49,20 +45,6 @@ Partial Public Class element
         End Set
     End Property
 #Region "Electrical data"
-    Public _length As Double
-    Public _ShowLength As Boolean
-    Public GapCPC As Boolean
-    Public _ShowMeth As Boolean
-    Public Ib_old As Double
-    Public Zs_old As Double
-    Public PFC_old As Double
-    Public EffectiveTTForIncomerReport As Boolean
-    Public it, itTerm As Double
-    Public it_allowable As Double
-    Public Iz As Double
-    Public _Inn As Double
-    Public _InnForSelectivity As Double
-    Public UserDefinedIt As Boolean
 
     Overridable Property ShowMethod As Boolean
         Get
@@ -205,11 +187,7 @@ Overridable Property ShowMethodProp As Boolean
         End Set
     End Property
 
-    Public _ShowZs As Boolean
-    Public _ShowZs80 As Boolean
-    Public _ShowPFC As Boolean
 
-    Public SupplyConnection As supply.EnumSupplyConnection
 
     Public Function NeedDescriptionRefresh() As Boolean
         If _ShowWatts OrElse _ShowIb OrElse _ShowKVA OrElse _ShowLEV OrElse _ShowDIb Then
@@ -330,7 +308,6 @@ Overridable Property ShowMethodProp As Boolean
         Return ""
     End Function
 
-    Public _Inn_RCD As Double
     Public Property Inn_RCD As Double
         Get
             Return _Inn_RCD
@@ -351,7 +328,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public _IDn_RCD As Double
     Public Property IDn_RCD As Double
         Get
             If use_rcd Then
@@ -366,7 +342,7 @@ Overridable Property ShowMethodProp As Boolean
                 Else
                     ' A fixed RCD always reports the device's own sensitivity, whatever is stored
                     ' in _IDn_RCD.
-                    Return rcd_in.get_IDn_RCD()
+                    Return rcd_in.IDn_RCD(Nothing)
                 End If
             Else
                 Return _IDn_RCD
@@ -386,7 +362,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public _use_rcd As Boolean
     Public Property use_rcd As Boolean
         Get
             Return _use_rcd
@@ -403,7 +378,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public _GEMCReader As CyriRo.GEMCMaster.GEMCMeter
     Public Overridable Property GEMCReader As CyriRo.GEMCMaster.GEMCMeter
         Get
             Return _GEMCReader
@@ -420,7 +394,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public _rcd_load_end As Boolean
     Public Property rcd_load_end As Boolean
         Get
             Return _rcd_load_end
@@ -435,7 +408,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public _gemcreader_load_end As Boolean
     Public Property gemcreader_load_end As Boolean
         Get
             Return _gemcreader_load_end
@@ -465,7 +437,6 @@ Overridable Property ShowMethodProp As Boolean
         Return False
     End Function
 
-    Public _RCD_Backup As Boolean
     Public Overridable Property RCD_Backup As Boolean
         Get
             Return _RCD_Backup
@@ -478,7 +449,6 @@ Overridable Property ShowMethodProp As Boolean
         End Set
     End Property
 
-    Public _SPDSettings As SPDSettings
     Public Overridable Property SPDSettings As SPDSettings
         Get
             Return _SPDSettings
@@ -493,7 +463,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public _AFDDNotRequired As Boolean
     Public Property AFDDNotRequired As Boolean
         Get
             Return _AFDDNotRequired
@@ -505,7 +474,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public _AFDD As Boolean
     Public Property AFDD As Boolean
         Get
             Return _AFDD
@@ -526,7 +494,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public _cpd_load_end As Boolean
     Public Property cpd_load_end As Boolean
         Get
             ' A stored True is reported only when _kind is not "1000". A stored False is always
@@ -547,7 +514,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public _BiDir As Boolean
     Public Property BiDir As Boolean
         Get
             Return _BiDir
@@ -566,26 +532,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public Cg As Double
-    Public Cuv As Boolean
-    Public RDF As Double
-    Public _CgSimultaneous As Boolean
-    Public Ca As Double
-    Public k As Double
-    Public k_cpc_m As Double
-    Public _dfSaved As Double
-    Public X2 As Double
-    Public OmitSWA As Boolean
-    Public protection_KA As Double
-    Public RENEW_L1_W As Double
-    Public RENEW_L2_W As Double
-    Public RENEW_L3_W As Double
-    Public ParentRENEW_L1_W As Double
-    Public ParentRENEW_L2_W As Double
-    Public ParentRENEW_L3_W As Double
-    Public RENEW_L1_VAx As Double
-    Public RENEW_L2_VAx As Double
-    Public RENEW_L3_VAx As Double
     Public Function RCD_Backup_use(earthing_system As Integer, reg_411_3_1_2 As Boolean) As Boolean
         ' A final circuit under reg_411_3_1_2 skips the TT check and uses the stored RCD_Backup
         ' flag.
@@ -759,7 +705,6 @@ Overridable Property ShowMethodProp As Boolean
     Public Function getParentRENEW_L3_A() As Double
         Return ParentRENEW_L3_W / VoltsPhase
     End Function
-    Public _DeviceSettings As List(Of DeviceIn.DeviceSettingContainer)
     Public Property DeviceSettings() As List(Of DeviceIn.DeviceSettingContainer)
         Get
             Return _DeviceSettings
@@ -802,14 +747,12 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public _pre_make_close_op As Boolean
     Public Overrides Function _no_events() As Boolean
         ' Deserializing and a pending close operation both suppress undo-triggered redraws and
         ' recalculations.
         If _deserializing Then Return True
         Return MyBase._no_events() OrElse _pre_make_close_op
     End Function
-    Public _PDSCId As String
     Public Property PDSCID As String
         Get
             Return _PDSCId
@@ -829,7 +772,6 @@ Overridable Property ShowMethodProp As Boolean
         End Set
     End Property
 
-    Public _RCDId As String
     Public Property RCDId As String
         Get
             Return _RCDId
@@ -857,7 +799,6 @@ Overridable Property ShowMethodProp As Boolean
             Return getDeviceIn(Me.RCDId, False)
         End Get
     End Property
-    Public timer_for_maxZs As Integer
     Public Property timer_for_maxZs_Prop As Integer
         Get
             Return timer_for_maxZs
@@ -869,12 +810,6 @@ Overridable Property ShowMethodProp As Boolean
             End If
         End Set
     End Property
-    Public R2_from_source As Double
-    Public X2_from_source As Double
-    Public _touchVolts As Double
-    Public CPC_Installation As String
-    Public useParallelCables As Boolean
-    Public _RCDAdjustableSec As Double
     Public Function getRCDAdjustableSettingsString(Optional ByVal oneline As Boolean = True, Optional ByVal simple As Boolean = False) As String
         If use_rcd AndAlso DeviceInRCD.RCD_Adjustable Then
             If simple Then
@@ -890,10 +825,6 @@ Overridable Property ShowMethodProp As Boolean
         End If
         Return ""
     End Function
-    Public MotorStarDeltaPosition As Integer
-    Public LimitedFaults_IscMax As Double
-    Public IsBusbar As Boolean
-    Public ActualParent As Tree.TreeNode
     Public Function Z2_from_source() As Double
         ' This is the impedance magnitude rounded to four places, for example R 0.3 and X 0.4 give
         ' 0.5.

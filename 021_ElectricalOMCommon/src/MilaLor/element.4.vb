@@ -9,29 +9,11 @@ Imports MiviTro.Generics
 Imports MiviTro.Serialize
 Imports MiviTro.Render
 Imports CustomVDFObjects
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 
 Partial Public Class element
     Inherits Tree.TreeNode
     Implements ISerializable
-    Public _PhPh As Integer
-    Public _PDSCIncomerId As String
-    Public protectionService_KA As Double
-    Public MultiplierForInn As Double
-    Public _ParallelProtection As Integer
-    Public _ParallelProtectionDerating As Double
-    Public Reg419 As Boolean
-    Public LEDSC As Boolean
-    Public BESSRatingKVA As Double
-    Public MotorStartingCurrentM As Double
-    Public MotorStartingCurentDuration As Double
-    Public _MotorType As String
-    Public UseVSDClearingTime As Boolean
-    Public VSDClearingTime As Double
-    Public _TwoPhaseType As String
-    Private force_phaseForSwitchboardFromColor As Boolean
-    Public _VoltsPhase As Double
-    Public _VoltsThreePhase As Double
 #Region "Properties"
     ''' <summary>
     ''' For an inverter-load circuit that has no CPD of its own, takes breaking capacity, settings
@@ -575,14 +557,6 @@ Partial Public Class element
             End If
         End Set
     End Property
-    Public Enum EnumPhaseForSwitchBoard
-        L1 = 0
-        L2 = 1
-        L3 = 2
-        L1L2 = 3
-        L2L3 = 4
-        L1L3 = 5
-    End Enum
     <System.ComponentModel.DisplayName("Phase"), System.ComponentModel.Category("Phase"), System.ComponentModel.Browsable(True), System.ComponentModel.TypeConverter(GetType(EnumDescConverter)), Reflection.Obfuscation(Feature:="renaming")>
     Public Property phaseForSwitchBoardPropertyGrid() As EnumPhaseForSwitchBoard
         Get
@@ -714,7 +688,6 @@ Partial Public Class element
         If IsPhPh() Then Return VoltsPhase
         Return VoltsThreePhase
     End Function
-    Public CTE As Boolean
     Public Function IsRLV() As Boolean
         ' Requires CTE. The limit is 55 V to earth for single-phase elements, and 64 V for
         ' phase-to-phase or three-phase elements.
@@ -749,9 +722,6 @@ Partial Public Class element
             Return (l1 + l3) / 2
         End If
     End Function
-    Public _CPDPoles As Int32
-    Public _DC_Ikm As Double
-    Public UpsteamDeviceExistsForInn As Boolean  '2014-03-31
 
 
 #End Region

@@ -1,14 +1,14 @@
 Imports ElectricalOMCommon
 Imports System.Runtime.Serialization
-Imports MilaLor.Cable.Quote
-Imports MilaLor.Cable.Schedule
-Imports MilaLor.Data._3DFaces
-Imports MilaLor.Data.FinalCircuits
-Imports MilaLor.Helpers
-Imports MilaLor.Parcel
-Imports MilaLor.Tree
+Imports ElectricalOMCommon.Cable.Quote
+Imports ElectricalOMCommon.Cable.Schedule
+Imports ElectricalOMCommon.Data._3DFaces
+Imports ElectricalOMCommon.Data.FinalCircuits
+Imports ElectricalOMCommon.Helpers
+Imports ElectricalOMCommon.Parcel
+Imports ElectricalOMCommon.Tree
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class element
     Inherits TreeNode
     Implements ISerializable

@@ -1,47 +1,14 @@
 Imports ElectricalOMCommon
 Imports System.ComponentModel
-Imports MilaLor.Data.FinalCircuits
-Imports MilaLor.Tree
+Imports ElectricalOMCommon.Data.FinalCircuits
+Imports ElectricalOMCommon.Tree
 
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
     Partial Public Class element
         Inherits TreeNode
         Implements System.Runtime.Serialization.ISerializable
 
-        Public ApplyCalcsFlag As Boolean
-        Public cable_element As Integer
-        Public NORMAL_TEMP_S1 As Double
-        Public k_PhaseFault As Double
-        Public _StandardForCable As String
-        Public OmitIn As Boolean
-        Public VoltDropSetting As Integer
-        Public VoltageStepForFaultLevel As Double
-        Public cpc_el As Integer
-        Public cpc_ins As Integer
-        Public hDay As Double
-        Public kWhProf As String
-        Public PDID As String
-        Public PDIDUse As Boolean
-        Public PDCustomUse As Boolean
-        Public PDCustom As String
-        ''' <summary>
-        ''' Zero-based store behind InrushStartStep.
-        ''' </summary>
-        Public CumInS As Integer
-        Public PDHide As Boolean
-        Public EFID As String
-        Public EFIDUse As Boolean
-        Public EFCustomUse As Boolean
-        Public EFCustom As String
-        ''' <summary>
-        ''' Held only until SetDeviceIDsToEditor passes it on.
-        ''' </summary>
-        Public _tmp_device_symbol_for_propery As Object
-        Public _HideConductor As Boolean
-        Public _HideCalcs As Boolean
-        Public ActiveSupply As supply
-        Public IscScenarios As List(Of ShortCircuitCalc)
 
 
         ''' <summary>
@@ -629,16 +596,16 @@ Namespace Global.MilaLor
         End Property
 
         Public Overridable Sub SetDeviceIDsToEditor()
-            If main IsNot Nothing Then main.FinalCircuitEditor1.SetDeviceIDs()
+            If _ActiveMain() IsNot Nothing Then _ActiveMain().FinalCircuitEditor1.SetDeviceIDs()
             ' The stored symbol is passed on once and then cleared.
-            If main IsNot Nothing Then main.AfterDeviceIDChanges(_tmp_device_symbol_for_propery)
+            If _ActiveMain() IsNot Nothing Then _ActiveMain().AfterDeviceIDChanges(_tmp_device_symbol_for_propery)
             _tmp_device_symbol_for_propery = Nothing
         End Sub
 
         Function IsPFCConnectionDB(p As db) As Boolean
             ' kind must convert to an integer, and 100 or above marks a connection DB. A busbar
             ' trunking section without predefined load set to Yes also counts.
-            Return CInt(p.kind) >= 100 OrElse (p.useDForPreDefineLoad <> EnumuseDForPreDefineLoad.Yes AndAlso p.BusBarTrunkingSection = True)
+            Return CInt(p.kind) >= 100 OrElse (p.useDForPreDefineLoad <> 1 AndAlso p.BusBarTrunkingSection = True)
         End Function
 
         Function getPFCPanel() As db
@@ -703,17 +670,17 @@ Namespace Global.MilaLor
                 ' Begin and end undo share token u, so the change and its redraw undo as one step.
                 ' Without main the value is not applied at all.
                 If tr IsNot Nothing Then tr._RaiseNeedsBeginUndo("Hide Cals", False, u)
-                If main IsNot Nothing Then
+                If _ActiveMain() IsNot Nothing Then
                     If _HC <> value Then  'check if the calculations is the same, and if yes, don't do any recalculations for this circuit/db
                         r_calcs = True
                     End If
                     HideCalcs = value
-                    main.RedrawSchematic()
+                    _ActiveMain().RedrawSchematic()
                     ' Node text and the save flag are updated only when _HC differed, while the
                     ' schematic is redrawn either way.
                     If r_calcs = True Then
                         _set_node_text(Me, False)
-                        main.is_save()
+                        _ActiveMain().is_save()
                     End If
                 End If
                 If tr IsNot Nothing Then tr._RaiseNeedsEndUndo(u)

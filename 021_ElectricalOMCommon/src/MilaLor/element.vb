@@ -1,23 +1,11 @@
 Imports ElectricalOMCommon
 Imports System.Runtime.Serialization
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class element
     Inherits Tree.TreeNode
     Implements ISerializable
 
-    Public load, Ib, max_zs_for_report As Double
-    Public SPD As Boolean
-    Public Ief, minIsc, maxIsc As Double
-    Public Ct, s1, t As Double
-    Public R1, X1 As Double
-    Public ZsOnEarthFault As Double
-    Public VoltsEarth As Double
-    Public VD_L1_TOTAL_REPORT, VD_L2_TOTAL_REPORT, VD_L3_TOTAL_REPORT As Double
-    Public maxVoldDrop As Double
-    Public LengthFactor As Double
-    Public NECContLoad As Boolean
 
-    Private _ASNZSHeatedOrCooledArea As Boolean
 
     Public Property ASNZSHeatedOrCooledArea As Boolean
         Get
@@ -109,7 +97,6 @@ Partial Public Class element
         Return board.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.Domestic OrElse board.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.MultipleDomestic
     End Function
 
-    Private _ASNZSExtraPoints As Data.FinalCircuits.ASNZSExtraPoint()
 
     Public Property ASNZSExtraPoints As Data.FinalCircuits.ASNZSExtraPoint()
         Get
@@ -134,7 +121,6 @@ Partial Public Class element
         Return ret
     End Function
 
-    Private _GM As GradingMargin
 
     Public Property GM As GradingMargin
         Get
@@ -146,7 +132,6 @@ Partial Public Class element
         End Set
     End Property
 
-    Private _SelMarks As SelectivityMarks
 
     Public Property SelMarks As SelectivityMarks
         Get

@@ -2,15 +2,15 @@ Imports ElectricalOMCommon
 Imports System.Drawing.Drawing2D
 Imports System.Math
 Imports System.Runtime.Serialization
-Imports MilaLor.Excel_OM
-Imports MilaLor.Reports.Graphics
-Imports MilaLor.Tree
-Imports MilaLor.VisioMembers
+Imports ElectricalOMCommon.Excel_OM
+Imports ElectricalOMCommon.Reports.Graphics
+Imports ElectricalOMCommon.Tree
+Imports ElectricalOMCommon.VisioMembers
 Imports MiviTro.Geometry
 
-Namespace Global.MilaLor
+Namespace Global.ElectricalOMCommon
 Partial Public Class supply
-    Inherits MilaLor.Tree.TreeNode
+    Inherits ElectricalOMCommon.Tree.TreeNode
     Implements ISerializable
 
     Public Function getMaxVDLimit(isForFinalCircuit As Boolean, element As element) As Double
@@ -610,7 +610,7 @@ Partial Public Class supply
             If ownerTreeView IsNot Nothing Then
                 ' The label edit is wrapped in one undo group. The same lock value closes it
                 ' below.
-                ownerTreeView._RaiseNeedsBeginUndo("Label edit", , undo_lock)
+                ownerTreeView._RaiseNeedsBeginUndo("Label edit", False, undo_lock)
             End If
 
             ' The change test has to run before Description is assigned. Otherwise the old and new

@@ -27,6 +27,12 @@ Public Class TreeNode
         [FC]
         [DB]
         [Spare]
+        None = -1
+        TRAFO = 4
+        LP
+        TB
+        SU
+        DBS = DB
     End Enum
 
     ''' <summary>

@@ -16,7 +16,7 @@ Public Class EditCables
         For Each tEnum As [Enum] In [Enum].GetValues(GetType(EnumCoresType))
             ComboBoxCoresType.Items.Add(Functions.GetPropertyDescription(tEnum))
         Next
-        For Each tEnum As [Enum] In [Enum].GetValues(GetType(Data.Cable.EnumConductorMaterial))
+        For Each tEnum As [Enum] In [Enum].GetValues(GetType(EnumConductorMaterial))
             ComboBoxMaterial.Items.Add(Functions.GetPropertyDescription(tEnum))
         Next
         For Each tEnum As [Enum] In [Enum].GetValues(GetType(EnumCableInsulation))
@@ -25,7 +25,7 @@ Public Class EditCables
         For Each tEnum As [Enum] In [Enum].GetValues(GetType(EnumSheathType))
             ComboBoxSheath.Items.Add(Functions.GetPropertyDescription(tEnum))
         Next
-        For Each tEnum As [Enum] In [Enum].GetValues(GetType(EnumInstallationPhase))
+        For Each tEnum As [Enum] In [Enum].GetValues(GetType(CableInstallation.EnumInstallationPhase))
             ComboBoxInstallationPhase.Items.Add(Functions.GetPropertyDescription(tEnum))
         Next
     End Sub
@@ -138,7 +138,7 @@ Public Class EditCables
 
             Dim tInst As TreeNode = tCatNode.Nodes.Add(tfrm.SelectedMethod.Description)
             Dim tCable As Cable = CType(tInstallationHolder.ExtendedTag, Cable)
-            tInst.ExtendedTag = New CableInstallation(CType(ComboBoxInstallationPhase.SelectedIndex, EnumInstallationPhase), tCable, tfrm.SelectedMethod)
+            tInst.ExtendedTag = New CableInstallation(CType(ComboBoxInstallationPhase.SelectedIndex, CableInstallation.EnumInstallationPhase), tCable, tfrm.SelectedMethod)
         End If
     End Sub
 
@@ -222,7 +222,7 @@ Public Class EditCables
                     NumericUpDownAddCores.Value = 1
                     DataGridViewSheathData.Visible = False
                     ComboBoxSelectedCore.Items.Clear()
-                    If tCable.Sheath IsNot Nothing AndAlso tCable.SheathType <> Cable.EnumSheathType.NoSheath Then
+                    If tCable.Sheath IsNot Nothing AndAlso tCable.SheathType <> EnumSheathType.None Then
                         For Each tCores As Integer In tCable.Sheath.SheathCPCCores.Keys
                             ComboBoxSelectedCore.Items.Add(tCores)
                         Next
@@ -359,8 +359,8 @@ Public Class EditCables
     Private Sub ComboBoxSheath_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBoxSheath.SelectedIndexChanged
         If Not UnderSelect Then
             Dim tCable As Cable = CType(CType(TreeView1.SelectedNode, TreeNode).ExtendedTag, Cable)
-            tCable.SheathType = CType(ComboBoxSheath.SelectedIndex, Cable.EnumSheathType)
-            If tCable.SheathType <> Cable.EnumSheathType.NoSheath Then
+            tCable.SheathType = CType(ComboBoxSheath.SelectedIndex, EnumSheathType)
+            If tCable.SheathType <> EnumSheathType.None Then
                 ' SheathProperties is created only once. Switching to NoSheath and back keeps the
                 ' core data already entered.
                 If tCable.Sheath Is Nothing Then

@@ -63,6 +63,9 @@ Public Class FinalCircuitType
         <ComponentModel.Description("Other Final Circuits")> OtherFinalCircuits
         <ComponentModel.Description("Renewable source")> RenewableSource
         <ComponentModel.Description("Electric Vehicle Charging Point")> EVPoint
+        None
+        NotSelected
+        LightingPoint
     End Enum
 
     <NonSerialized> Private _Xelement As XElement
