@@ -57,4 +57,5 @@ Partial Class GEMCFastLogsReport
     Private WithEvents XrLabel22 As DevExpress.XtraReports.UI.XRLabel
     Private WithEvents XrLabel21 As DevExpress.XtraReports.UI.XRLabel
     Private WithEvents GroupHeader1 As DevExpress.XtraReports.UI.GroupHeaderBand
+    Friend WithEvents GemcDataSet1 As GEMCDataSet
 End Class

@@ -22,7 +22,7 @@ Partial Public Class GEMCMasterEditor
     End Property
 
     Private _drows As New List(Of DataGridViewRow)
-    Private _main As Object = Nothing
+    Friend _main As Object = Nothing
     Private WithEvents _timer As New Timer
     Private _AutoRefreshOn As Boolean = False
     Private _ReadOnlyMode As Boolean = False
@@ -58,16 +58,17 @@ Partial Public Class GEMCMasterEditor
                 ' the matching call with False must come from code that runs while the dialog is
                 ' open.
                 SplashScreen.ShowDialog(Me)
+                ' Released only once its modal loop has ended: under Mono the dialog owns the
+                ' windows made while it runs, such as the report preview.
+                SplashScreen.Dispose()
             End If
         Else
             ' Same liveness test as above, so calling with False when no screen is up, or calling
             ' it twice, does nothing.
             If Not SplashScreen Is Nothing AndAlso SplashScreen.IsDisposed = False AndAlso _
                 SplashScreen.Disposing = False Then
-                ' The screen is hidden first so it leaves the view before its resources are
-                ' released.
+                ' Hiding the screen ends its modal loop, after which it is released.
                 SplashScreen.Hide()
-                SplashScreen.Dispose()
             End If
         End If
     End Sub

@@ -156,7 +156,7 @@ Partial Public Class GEMCMasterEditor
 
                     ' Removing a bound row through the BindingSource also removes its GEMCMaster
                     ' from _gemcmasters.
-                    dgvMCMasters.Rows.Remove(dgvMCMasters.SelectedRows.Item(0))
+                    CType(dgvMCMasters.DataSource, BindingSource).RemoveAt(dgvMCMasters.SelectedRows.Item(0).Index)
                     dgvMCMasters_RefreshData()
                 End If
             Else
@@ -361,6 +361,18 @@ Partial Public Class GEMCMasterEditor
 
             dgvMCMasters.SuspendLayout()
 
+            ' The columns are mapped before the grid is bound: Mono binds a column to its property
+            ' only when the data source is set.
+            dgvMCMasters.Columns.Item("Column1").DataPropertyName = "Metcfg_Name"
+            dgvMCMasters.Columns.Item("Column2").DataPropertyName = "Metcfg_Model"
+            dgvMCMasters.Columns.Item("Column3").DataPropertyName = "Metcfg_Serial_Num"
+            dgvMCMasters.Columns.Item("Column4").DataPropertyName = "IP"
+            dgvMCMasters.Columns.Item("Column5").DataPropertyName = "Port"
+            dgvMCMasters.Columns.Item("Column6").DataPropertyName = "Username"
+            dgvMCMasters.Columns.Item("Column7").DataPropertyName = "Password"
+            dgvMCMasters.Columns.Item("Column8").DataPropertyName = "LastRefresh"
+            dgvMCMasters.Columns.Item("Column10").DataPropertyName = "MeterTime"
+
             dgvMCMasters.DataSource = _datasource
 
 
@@ -382,16 +394,6 @@ Partial Public Class GEMCMasterEditor
             Next
 
             If dgvMCMasters IsNot Nothing AndAlso dgvMCMasters.Columns("Column1") IsNot Nothing Then
-                dgvMCMasters.Columns.Item("Column1").DataPropertyName = "Metcfg_Name"
-                dgvMCMasters.Columns.Item("Column2").DataPropertyName = "Metcfg_Model"
-                dgvMCMasters.Columns.Item("Column3").DataPropertyName = "Metcfg_Serial_Num"
-                dgvMCMasters.Columns.Item("Column4").DataPropertyName = "IP"
-                dgvMCMasters.Columns.Item("Column5").DataPropertyName = "Port"
-                dgvMCMasters.Columns.Item("Column6").DataPropertyName = "Username"
-                dgvMCMasters.Columns.Item("Column7").DataPropertyName = "Password"
-                dgvMCMasters.Columns.Item("Column8").DataPropertyName = "LastRefresh"
-                dgvMCMasters.Columns.Item("Column10").DataPropertyName = "MeterTime"
-
                 ' The connection columns (IP, Port, Username, Password) and the link and button
                 ' columns come first, with device details after.
                 dgvMCMasters.Columns.Item("Column4").DisplayIndex = 0

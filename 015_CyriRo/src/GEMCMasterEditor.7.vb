@@ -153,11 +153,13 @@ Partial Public Class GEMCMasterEditor
         If ToolStripButtonRandom.Checked Then
             For Each m In allmeters
                 If m IsNot Nothing Then
-                    m.ThresholdAmps = Random.Shared.Next(m.maxAmps - 2, m.maxAmps + 2)
+                    m.ThresholdAmps = _random.Next(m.maxAmps - 2, m.maxAmps + 2)
                 End If
             Next
         End If
     End Sub
+
+    Private Shared ReadOnly _random As New Random()
 
     Public Sub RefreshMeters(ByVal _gemcmast As List(Of GEMCMaster))
         RaiseEvent OnRefreshMeters(Me, _gemcmast)

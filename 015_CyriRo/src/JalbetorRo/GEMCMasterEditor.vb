@@ -28,7 +28,7 @@ Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Rebar
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Tab
 Imports TableLayoutPanelCellPosition = System.Windows.Forms.TableLayoutPanelCellPosition
 
-Namespace Global.JalbetorRo
+Namespace Global.CyriRo
 Partial Public Class GEMCMasterEditor
     Inherits System.Windows.Forms.Form
 

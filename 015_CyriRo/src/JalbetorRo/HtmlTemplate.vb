@@ -1,5 +1,5 @@
 Imports CyriRo
-Namespace Global.JalbetorRo
+Namespace Global.CyriRo
 ''' <summary>
 ''' Holds the static HTML, styles and script for the live meter readings page.
 ''' </summary>
