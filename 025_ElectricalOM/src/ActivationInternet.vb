@@ -27,7 +27,7 @@ Public Class ActivationInternet
         If TextBox1.Text.Length = 0 Then
             Return
         End If
-        If Functions.stateVars("useUSB") Or isForUSBUpdate Then
+        If ElectricalOMCommon.Functions.stateVars("useUSB") Or isForUSBUpdate Then
 
             If lang = "_en" Then
                 Label3.Text = "Communicating with GARVAVIK Ltd"
@@ -107,9 +107,9 @@ Public Class ActivationInternet
         ProgressBar1.MarqueeAnimationSpeed = 10
         ' If a signature is already stored in the registry, Deactivate replaces Activate at the
         ' same position.
-        If Not Functions.stateVars("useUSB") AndAlso Not isUpdateFromSpalsh Then
+        If Not ElectricalOMCommon.Functions.stateVars("useUSB") AndAlso Not isUpdateFromSpalsh Then
 
-            Functions.ValitadeRegistry()
+            ElectricalOMCommon.Functions.ValitadeRegistry()
             If LicenseManager.getXMLSingFromRegistry() IsNot Nothing Then
                 OK_Button.Visible = False
                 Button1.Location = OK_Button.Location

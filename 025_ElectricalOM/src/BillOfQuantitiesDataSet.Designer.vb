@@ -37,7 +37,7 @@ Partial Public Class BillOfQuantitiesDataSet
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0"),  _
      Global.System.Obsolete("This API supports obsolete formatter-based serialization. It should not be called o"& _ 
-        "r extended by application code.", DiagnosticId:="SYSLIB0051")>  _
+        "r extended by application code.")>  _
     Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
         MyBase.New(info, context, false)
         If (Me.IsBinarySerialized(info, context) = true) Then
@@ -431,7 +431,7 @@ Partial Public Class BillOfQuantitiesDataSet
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0"),  _
          Global.System.Obsolete("This API supports obsolete formatter-based serialization. It should not be called o"& _ 
-            "r extended by application code.", DiagnosticId:="SYSLIB0051")>  _
+            "r extended by application code.")>  _
         Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
             MyBase.New(info, context)
             Me.InitVars
@@ -816,7 +816,7 @@ Partial Public Class BillOfQuantitiesDataSet
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0"),  _
          Global.System.Obsolete("This API supports obsolete formatter-based serialization. It should not be called o"& _ 
-            "r extended by application code.", DiagnosticId:="SYSLIB0051")>  _
+            "r extended by application code.")>  _
         Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
             MyBase.New(info, context)
             Me.InitVars
@@ -1163,7 +1163,7 @@ Partial Public Class BillOfQuantitiesDataSet
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0"),  _
          Global.System.Obsolete("This API supports obsolete formatter-based serialization. It should not be called o"& _ 
-            "r extended by application code.", DiagnosticId:="SYSLIB0051")>  _
+            "r extended by application code.")>  _
         Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
             MyBase.New(info, context)
             Me.InitVars
@@ -1572,7 +1572,7 @@ Partial Public Class BillOfQuantitiesDataSet
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0"),  _
          Global.System.Obsolete("This API supports obsolete formatter-based serialization. It should not be called o"& _ 
-            "r extended by application code.", DiagnosticId:="SYSLIB0051")>  _
+            "r extended by application code.")>  _
         Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
             MyBase.New(info, context)
             Me.InitVars

@@ -167,7 +167,7 @@ Partial Public Class CablesScheduleDwg
                     ' holds whatever drawing the change leaves there.
                     ComboBoxPanels.SelectedIndex = i
                     Dim S1 As String = ComboBoxPanels.SelectedItem.ToString
-                    S1 = Functions.GetExportFileDescription(S1)
+                    S1 = ElectricalOMCommon.Functions.GetExportFileDescription(S1)
 
                     Dim FileName As String = FolderBrowserDialog1.SelectedPath & "\EOM_CableSchedule_" & S1 & ".dwg"
 

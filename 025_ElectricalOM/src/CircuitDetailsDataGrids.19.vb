@@ -5,9 +5,6 @@ Imports ElectricalOMCommon
 Partial Public Class CircuitDetailsDataGrids
     Inherits UserControl
 
-    Private Property DataGridViewPD As DataGridView
-    Private Property DataGridViewVD As DataGridView
-    Private Property DataGridViewLoadDensities As DataGridView
 
 
 

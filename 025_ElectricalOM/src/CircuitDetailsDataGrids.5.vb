@@ -30,7 +30,6 @@ Partial Public Class CircuitDetailsDataGrids
 
 #Region "Defs"
 
-    Private Property DataGridViewLoadDensities As System.Windows.Forms.DataGridView
 
 #End Region
 

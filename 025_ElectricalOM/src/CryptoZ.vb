@@ -55,9 +55,7 @@ Public Class CryptoZ
         process.StartInfo.RedirectStandardInput = True
         process.StartInfo.RedirectStandardOutput = True
         process.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-        process.StartInfo.ArgumentList.Add("1")
-        process.StartInfo.ArgumentList.Add(If(stringToDecript, ""))
-        process.StartInfo.ArgumentList.Add(If(sn Is Nothing, "", sn))
+        process.StartInfo.Arguments = ProcessArguments.Join("1", If(stringToDecript, ""), If(sn Is Nothing, "", sn))
         process.Start()
         process.WaitForExit()
         Dim output As String = process.StandardOutput.ReadToEnd()
@@ -73,10 +71,7 @@ Public Class CryptoZ
         process.StartInfo.RedirectStandardInput = True
         process.StartInfo.RedirectStandardOutput = True
         process.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-        process.StartInfo.ArgumentList.Add("0")
-        process.StartInfo.ArgumentList.Add(stringToEncrypt)
-        process.StartInfo.ArgumentList.Add(CStr(issn))
-        process.StartInfo.ArgumentList.Add(If(sn Is Nothing, "", sn))
+        process.StartInfo.Arguments = ProcessArguments.Join("0", stringToEncrypt, CStr(issn), If(sn Is Nothing, "", sn))
         process.Start()
         process.WaitForExit()
         Dim output As String = process.StandardOutput.ReadToEnd()

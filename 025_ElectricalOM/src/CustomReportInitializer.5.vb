@@ -84,7 +84,7 @@ Partial Module CustomReportInitializer
 
         idx = 0
 
-        For Each shape As BaseShape In Functions._ActiveMain.GetCustomSymbols()
+        For Each shape As BaseShape In ElectricalOMCommon.Functions._ActiveMain.GetCustomSymbols()
             ' AndAlso keeps the Price lookup from running on shapes that have no Price property.
             If shape.Properties.ContainsKey("Price") AndAlso shape.Properties("Price") > 0 Then
                 ' The key includes the price, so one label with two prices gives two rows, for
@@ -194,7 +194,7 @@ Partial Module CustomReportInitializer
 
         Dim IconsAggregate As New Hashtable
         idx = 0
-        For Each shape As BaseShape In Functions._ActiveMain.GetCustomSymbols()
+        For Each shape As BaseShape In ElectricalOMCommon.Functions._ActiveMain.GetCustomSymbols()
             If shape.Properties.ContainsKey("Price") AndAlso shape.Properties("Price") > 0 Then
                 Dim text = shape._label_one.TextString & "[" & shape.Properties("Price") & "]"
                 If IconsAggregate.ContainsKey(text) Then

@@ -52,7 +52,7 @@ Partial Module CustomReportInitializer
         End If
 
         TopFrame.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.BillOfQuantities) + " report"
-        TopFrame.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        TopFrame.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         TopFrame.Office = main.Options.ProjectInfoControl1.getFirmOffice
         TopFrame.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         TopFrame.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -66,15 +66,15 @@ Partial Module CustomReportInitializer
         Dim NewLabelsItem As BillOfQuantitiesDataSet.LabelsRow
         NewLabelsItem = customreport.Labels.NewRow
         NewLabelsItem.File_label = main.FILENAME_PATH
-        NewLabelsItem.License_label = Functions.ReportLicenseLabel(main.RegulationString(), True)
+        NewLabelsItem.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString(), True)
 
-        NewLabelsItem.Project_label = Functions._ProjectData(False).ProjectInfo.Title
+        NewLabelsItem.Project_label = ElectricalOMCommon.Functions._ProjectData(False).ProjectInfo.Title
         ' Greek is the default prefix, and only "_en" switches it to English.
         Dim _Client As String = "Πελάτης: "
         If lang = "_en" Then _Client = "Client: "
 
         ' This produces two lines, e.g. "School" then "Client: " followed by the client detail.
-        NewLabelsItem.Project_label = Functions._ProjectData(main).ProjectInfo.Title + vbNewLine + _Client + Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        NewLabelsItem.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title + vbNewLine + _Client + ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
 
         If lang = "_en" Then
             NewLabelsItem.Report_label = "Bill of quantities"
@@ -149,7 +149,7 @@ Partial Module CustomReportInitializer
         End If
 
         TopFrame.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.BillOfQuantitiesByType) + " report"
-        TopFrame.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        TopFrame.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         TopFrame.Office = main.Options.ProjectInfoControl1.getFirmOffice
         TopFrame.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         TopFrame.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -161,13 +161,13 @@ Partial Module CustomReportInitializer
         Dim NewLabelsItem As BillOfQuantitiesDataSet.LabelsRow
         NewLabelsItem = customreport.Labels.NewRow
         NewLabelsItem.File_label = main.FILENAME_PATH
-        NewLabelsItem.License_label = Functions.ReportLicenseLabel(main.RegulationString(), True)
+        NewLabelsItem.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString(), True)
 
-        NewLabelsItem.Project_label = Functions._ProjectData(False).ProjectInfo.Title
+        NewLabelsItem.Project_label = ElectricalOMCommon.Functions._ProjectData(False).ProjectInfo.Title
         Dim _Client As String = "Πελάτης: "
         If lang = "_en" Then _Client = "Client: "
 
-        NewLabelsItem.Project_label = Functions._ProjectData(main).ProjectInfo.Title + vbNewLine + _Client + Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        NewLabelsItem.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title + vbNewLine + _Client + ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
 
         If lang = "_en" Then
             NewLabelsItem.Report_label = "Bill of quantities by equipment type"

@@ -12,4 +12,8 @@ Public Enum LicenseMethod
     NotSet = -1
     Demo = 0
     Licensed = 1
+    ''' <summary>
+    ''' The licence method the About box shows without a stop date; the licence start-up never sets it.
+    ''' </summary>
+    CCSoft = 2
 End Enum

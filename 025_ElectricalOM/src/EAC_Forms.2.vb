@@ -241,7 +241,7 @@ Partial Public Class EAC_Forms
 
                 ' Both options are read from the registry, not the project. When no key is
                 ' returned, the checkboxes keep their designer state.
-                Dim Myregistrykey As Microsoft.Win32.RegistryKey = Functions.ValitadeRegistry()
+                Dim Myregistrykey As Microsoft.Win32.RegistryKey = ElectricalOMCommon.Functions.ValitadeRegistry()
                 If Myregistrykey IsNot Nothing Then
                     Try
                         ' A missing value leaves the checkbox unchanged. A value CBool cannot

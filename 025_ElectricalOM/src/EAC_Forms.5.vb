@@ -215,7 +215,7 @@ Partial Public Class EAC_Forms
         frmReportviewer2._allowprint = _main.Reportview1.allowprint
         ' The same allowprint flag goes to the merge and to the viewer, so the merged file and the
         ' viewer agree on printing.
-        frmReportviewer2.reportFile = pdfFunctions.CreateMergedPDF(Functions.TempDirectory() & Functions.getGUID(), pdf_list, ElectricalOM.main.Reportview1.allowprint)
+        frmReportviewer2.reportFile = pdfFunctions.CreateMergedPDF(ElectricalOMCommon.Functions.TempDirectory() & Functions.getGUID(), pdf_list, ElectricalOM.main.Reportview1.allowprint)
 
 
         ' The cursor is restored before the modal viewer opens. Otherwise the wait cursor would

@@ -10,7 +10,7 @@ Public Class EduLicProcced
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OK_Button.Click
-        If Functions.stateVars("serialnumber") = TextBox1.Text Then
+        If ElectricalOMCommon.Functions.stateVars("serialnumber") = TextBox1.Text Then
             Me.DialogResult = DialogResult.OK
         Else
             If Electrical2OMeditionFunctions.lang = "_en" Then
@@ -30,7 +30,7 @@ Public Class EduLicProcced
     End Sub
 
     Private Sub main_SH(sender As Object, e As System.EventArgs) Handles MyBase.Activated
-        If Not Functions.stateVars("IsReg") Then
+        If Not ElectricalOMCommon.Functions.stateVars("IsReg") Then
             mainform.Close()
             Me.Close()
         End If

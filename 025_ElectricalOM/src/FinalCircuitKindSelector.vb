@@ -48,9 +48,9 @@ Public Class FinalCircuitKindSelector
                 ' in the same order, whatever the language.
                 If ComboBox1.SelectedIndex >= 0 Then
                     If _type = 1 Then
-                        Kind = Functions._ProjectData(_main).SinglePhaseFinalCircuitTypes(ComboBox1.SelectedIndex)
+                        Kind = ElectricalOMCommon.Functions._ProjectData(_main).SinglePhaseFinalCircuitTypes(ComboBox1.SelectedIndex)
                     Else
-                        Kind = Functions._ProjectData(_main).ThreePhaseFinalCircuitTypes(ComboBox1.SelectedIndex)
+                        Kind = ElectricalOMCommon.Functions._ProjectData(_main).ThreePhaseFinalCircuitTypes(ComboBox1.SelectedIndex)
                     End If
                     Me.DialogResult = Windows.Forms.DialogResult.OK
                     Me.Close()
@@ -71,7 +71,7 @@ Public Class FinalCircuitKindSelector
 
     Private Sub FinalCircuitKindSelector_Load(sender As Object, e As EventArgs) Handles Me.Load
         If _type = 1 Then   'single phase
-            For Each phisFinalCircuitType As FinalCircuitType In Functions._ProjectData(_main).SinglePhaseFinalCircuitTypes
+            For Each phisFinalCircuitType As FinalCircuitType In ElectricalOMCommon.Functions._ProjectData(_main).SinglePhaseFinalCircuitTypes
                 If Electrical2OMeditionFunctions.lang = "_en" Then
                     ComboBox1.Items.Add(phisFinalCircuitType.DescriptionEn)
 
@@ -80,7 +80,7 @@ Public Class FinalCircuitKindSelector
                 End If
             Next
         Else
-            For Each phisFinalCircuitType As FinalCircuitType In Functions._ProjectData(_main).ThreePhaseFinalCircuitTypes
+            For Each phisFinalCircuitType As FinalCircuitType In ElectricalOMCommon.Functions._ProjectData(_main).ThreePhaseFinalCircuitTypes
                 If Electrical2OMeditionFunctions.lang = "_en" Then
                     ComboBox1.Items.Add(phisFinalCircuitType.DescriptionEn)
 

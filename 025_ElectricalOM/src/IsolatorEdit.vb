@@ -14,11 +14,11 @@ Public Class IsolatorEdit
     Private Sub IsolatorEdit_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' Runs however the dialog closes, whether by OK, Cancel, Esc or the close box, so
         ' auto-save always comes back on.
-        Functions.DisableAutoSave = False
+        ElectricalOMCommon.Functions.DisableAutoSave = False
     End Sub
 
     Private Sub IsolatorEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Auto-save stays off from here until FormClosed.
-        Functions.DisableAutoSave = True
+        ElectricalOMCommon.Functions.DisableAutoSave = True
     End Sub
 End Class

@@ -269,8 +269,7 @@ Public Class LicenseManager
         myProcess.StartInfo.RedirectStandardInput = True
         myProcess.StartInfo.RedirectStandardOutput = True
         myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-        myProcess.StartInfo.ArgumentList.Add("3")
-        myProcess.StartInfo.ArgumentList.Add(prm_text_to_decrypt)
+        myProcess.StartInfo.Arguments = ProcessArguments.Join("3", prm_text_to_decrypt)
 
         myProcess.Start()
         myProcess.WaitForExit()
@@ -292,8 +291,7 @@ Public Class LicenseManager
         myProcess.StartInfo.RedirectStandardInput = True
         myProcess.StartInfo.RedirectStandardOutput = True
         myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-        myProcess.StartInfo.ArgumentList.Add("2")
-        myProcess.StartInfo.ArgumentList.Add(prm_text_to_encrypt)
+        myProcess.StartInfo.Arguments = ProcessArguments.Join("2", prm_text_to_encrypt)
 
         myProcess.Start()
         myProcess.WaitForExit()

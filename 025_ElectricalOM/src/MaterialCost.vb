@@ -51,7 +51,7 @@ Partial Public Class MaterialCost
     ''' The file name is appended with no separator, so DataDirectory() must return a path that
     ''' already ends in one.
     ''' </summary>
-    Private path As String = Functions.DataDirectory() & "MaterialCosts.eld"
+    Private path As String = ElectricalOMCommon.Functions.DataDirectory() & "MaterialCosts.eld"
     Private XMLDoc As New System.Xml.XmlDocument
     ''' <summary>
     ''' Each category has its own tag string. These values are not constants, so they can be changed

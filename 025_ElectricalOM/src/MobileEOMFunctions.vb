@@ -198,8 +198,8 @@ Public Module MobileEOMFunctions
         MEOM_UndoLock = -1
         ' Reference equality makes each circuit object count once by identity, even if its type
         ' compares equal to another circuit by value.
-        MEOM_CircuitsBefore = New HashSet(Of Object)(Collections.Generic.ReferenceEqualityComparer.Instance)
-        MEOM_PropertiesRecorded = New HashSet(Of Tree.TreeNode)(Collections.Generic.ReferenceEqualityComparer.Instance)
+        MEOM_CircuitsBefore = New HashSet(Of Object)(ReferenceEqualityComparer.Instance)
+        MEOM_PropertiesRecorded = New HashSet(Of Tree.TreeNode)(ReferenceEqualityComparer.Instance)
         MEOM_CircuitsMade = New List(Of Object)
         MEOM_TakenOut = New List(Of element)
         ' Undo history is cleared before the group opens, so the whole sync becomes one undo step
@@ -234,8 +234,8 @@ Public Module MobileEOMFunctions
         MEOM_Couplings = New List(Of MEOM_Coupling)
         Dim starts As New List(Of Schematics.Primitives.SwitchBoardOM)
         ' The chain walk below starts only from the boards that RVT_CollectCouplingStarts returns.
-        Revit.RVT_CollectCouplingStarts(new_main.TreeView1.Nodes, starts, New HashSet(Of Object)(Collections.Generic.ReferenceEqualityComparer.Instance))
-        Dim coupled_seen As New HashSet(Of Object)(Collections.Generic.ReferenceEqualityComparer.Instance)
+        Revit.RVT_CollectCouplingStarts(new_main.TreeView1.Nodes, starts, New HashSet(Of Object)(ReferenceEqualityComparer.Instance))
+        Dim coupled_seen As New HashSet(Of Object)(ReferenceEqualityComparer.Instance)
         For Each start As Schematics.Primitives.SwitchBoardOM In starts
             Dim sb As Schematics.Primitives.SwitchBoardOM = start
             ' coupled_seen.Add returns False for a board already visited. This ends the walk on a

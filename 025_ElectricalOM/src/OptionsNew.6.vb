@@ -300,7 +300,7 @@ Partial Public Class OptionsNew
         If skip_eom_in_int Then Exit Sub
         ' Stored as the lowercase string "true" or "false". It is read only at startup, hence the
         ' restart message.
-        Functions.ValitadeRegistry().SetValue("in_int", CheckBoxIN_INT.Checked.ToString.ToLower)
+        ElectricalOMCommon.Functions.ValitadeRegistry().SetValue("in_int", CheckBoxIN_INT.Checked.ToString.ToLower)
         MessageBox.Show("You must restart the application for changes to take effect", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
     End Sub
 

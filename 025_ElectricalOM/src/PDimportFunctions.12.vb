@@ -511,7 +511,7 @@ g0:
         ''' or is the first link. It returns Nothing if that board has no overcurrent device.
         ''' </summary>
         Public Shared Function SupplyFedBoardPdc(ByVal supply As PDEntity, ByVal cable As PDEntity) As System.Xml.Linq.XElement
-            If supply Is Nothing OrElse supply.EntityType <> PDEntiryType.Supply OrElse supply.x Is Nothing Then
+            If supply Is Nothing OrElse supply.EntityType <> PDEntiryType.source OrElse supply.x Is Nothing Then
                 Return Nothing
             End If
             Dim xnow = supply.x.Element("_pdc")

@@ -53,13 +53,13 @@ Public Class PageRenameForm
 #End Region
 
     Private Sub PageRenameForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
-        Functions.DisableAutoSave = False
+        ElectricalOMCommon.Functions.DisableAutoSave = False
     End Sub
 
     Private Sub PageRenameForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Auto-save stays off while the dialog is open; FormClosed turns it back on whatever the
         ' dialog result.
-        Functions.DisableAutoSave = True
+        ElectricalOMCommon.Functions.DisableAutoSave = True
 
         ' The page's own frame block is kept in _block; only a clone is filled with the preview's
         ' project info, so the "1", "2", "3" placeholders never reach the page's frame.

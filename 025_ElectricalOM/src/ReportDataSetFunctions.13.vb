@@ -68,7 +68,7 @@ Partial Module ReportDataSetFunctions
         Else
             f5.ReportTitle = reportview.ReportDescription(ElectricalOM.reportview.EnumReportType.ZsReport) & " report : " & db.Description
         End If
-        f5.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        f5.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         f5.Office = main.Options.ProjectInfoControl1.getFirmOffice()
         f5.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         f5.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -136,7 +136,7 @@ Partial Module ReportDataSetFunctions
 
 
         f3.File_label = main.FILENAME_PATH
-        f3.License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+        f3.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
 
 
         Dim client1 As String = "Πελάτης: "
@@ -147,7 +147,7 @@ Partial Module ReportDataSetFunctions
             client1 = "Client: "
         End If
 
-        f3.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbCrLf & client1 & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        f3.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbCrLf & client1 & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
         If devices_settings Then
             f3.Report_label = reportview.ReportDescription(ElectricalOM.reportview.EnumReportType.SelectivitySettingsOverview) & ": " & db.Description
         Else

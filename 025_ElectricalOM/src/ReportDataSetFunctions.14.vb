@@ -77,7 +77,7 @@ Partial Module ReportDataSetFunctions
         ElseIf lang = "_en" Then
             strclientLabel = "Client: "
         End If
-        row.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbCrLf & strclientLabel & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        row.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbCrLf & strclientLabel & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
         row.Report_label = reportview.ReportDescription(reportview.EnumReportType.CircuitNotes)
         If Not db Is Nothing Then
             row.Report_label &= ": " & db.Description

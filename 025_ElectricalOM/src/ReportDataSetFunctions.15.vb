@@ -66,7 +66,7 @@ Partial Module ReportDataSetFunctions
             row_labels.note = "Σημειώσεις"
         End If
         row_labels.File_label = main.FILENAME_PATH
-        row_labels.License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+        row_labels.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
 
         ' The Greek label is used unless the report is Polish or lang is "_en".
         Dim client_label As String = "Πελάτης: "
@@ -75,7 +75,7 @@ Partial Module ReportDataSetFunctions
         ElseIf lang = "_en" Then
             client_label = "Client: "
         End If
-        row_labels.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & client_label & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        row_labels.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & client_label & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
 
         row_labels.Report_label = reportview.ReportDescription(reportview.EnumReportType.Warnings)
         If db IsNot Nothing Then

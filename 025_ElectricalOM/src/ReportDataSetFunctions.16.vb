@@ -64,7 +64,7 @@ Partial Module ReportDataSetFunctions
 
 
         rowTopFrame.ReportTitle = ReportDescription(EnumReportType.ProtecticeDevicesCommissioning) & " report : " & db.Description
-        rowTopFrame.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        rowTopFrame.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         rowTopFrame.Office = main.Options.ProjectInfoControl1.getFirmOffice()
         rowTopFrame.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         rowTopFrame.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -88,7 +88,7 @@ Partial Module ReportDataSetFunctions
         End If
 
         rowLabel.File_label = main.FILENAME_PATH
-        rowLabel.License_label = Functions.ReportLicenseLabel(main.RegulationString(), True)
+        rowLabel.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString(), True)
         ' This label is kept unless the report language is Polish or lang is "_en".
         Dim ClientLabel = "Πελάτης: "
         If main.getLangReport = main.EnumLangReport.Polish Then
@@ -96,7 +96,7 @@ Partial Module ReportDataSetFunctions
         ElseIf lang = "_en" Then
             ClientLabel = "Client: "
         End If
-        rowLabel.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & ClientLabel & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        rowLabel.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & ClientLabel & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
         rowLabel.Report_label = ReportDescription(EnumReportType.Warnings) & ": " & db.Description
         ds.Labels.Rows.Add(rowLabel)
 
@@ -230,9 +230,9 @@ Partial Module ReportDataSetFunctions
                                     End If
                                     If cpdCounter = 1 Then
                                         ' The incomer pass always reports no arc-fault detection.
-                                        rowCommissioning.Afdd &= "Arc Fault Detection: " & Functions.BoolToYesNo(False)
+                                        rowCommissioning.Afdd &= "Arc Fault Detection: " & ElectricalOMCommon.Functions.BoolToYesNo(False)
                                     Else
-                                        rowCommissioning.Afdd &= "Arc Fault Detection: " & Functions.BoolToYesNo(el.AFDD)
+                                        rowCommissioning.Afdd &= "Arc Fault Detection: " & ElectricalOMCommon.Functions.BoolToYesNo(el.AFDD)
                                     End If
 
                                     If cpdCounter = 1 Then
@@ -243,7 +243,7 @@ Partial Module ReportDataSetFunctions
                                                 rowCommissioning.UseRCD &= " IΔn: " & itemdb.IncomerIDn_RCD & "mA - Delay: " & itemdb.IncomerRCDAdjustableSec & " s"
                                             End If
                                         Else
-                                            rowCommissioning.UseRCD = "RCD: " & Functions.BoolToYesNo(itemdb.useIncomerEarth)
+                                            rowCommissioning.UseRCD = "RCD: " & ElectricalOMCommon.Functions.BoolToYesNo(itemdb.useIncomerEarth)
                                         End If
                                     Else
                                         If el.use_rcd Then
@@ -252,7 +252,7 @@ Partial Module ReportDataSetFunctions
                                                 rowCommissioning.UseRCD &= " IΔn: " & el.IDn_RCD & "mA - Delay: " & el._RCDAdjustableSec & " s"
                                             End If
                                         Else
-                                            rowCommissioning.UseRCD = "RCD: " & Functions.BoolToYesNo(el.use_rcd)
+                                            rowCommissioning.UseRCD = "RCD: " & ElectricalOMCommon.Functions.BoolToYesNo(el.use_rcd)
                                         End If
 
                                     End If

@@ -47,7 +47,7 @@ Partial Module ReportDataSetFunctions
             End If
         End If
         row2.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.ProtecticeDevicesCommissioning) & " report : " & db_info.DB.Description
-        row2.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        row2.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         row2.Office = main.Options.ProjectInfoControl1.getFirmOffice
         row2.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         row2.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -59,7 +59,7 @@ Partial Module ReportDataSetFunctions
         Dim row As ProtectiveDeviceCommissioningDataSet.LabelsRow = CType(reportDS.Labels.NewRow, ProtectiveDeviceCommissioningDataSet.LabelsRow)
 
         row.File_label = main.FILENAME_PATH
-        row.License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+        row.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
 
         ' The initial label stays unless the report language is Polish or lang is "_en".
         Dim client1 As String = "Πελάτης: "
@@ -68,9 +68,9 @@ Partial Module ReportDataSetFunctions
         ElseIf lang = "_en" Then
             client1 = "Client: "
         End If
-        row.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine _
+        row.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine _
           & client1 _
-          & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+          & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
 
         row.Report_label = reportview.ReportDescription(reportview.EnumReportType.Warnings) & ": " & db_info.DB.Description
 
@@ -225,9 +225,9 @@ Partial Module ReportDataSetFunctions
                             End If
                             If i = 1 Then
                                 ' The incomer row always reports no arc fault detection.
-                                rowt.Afdd &= "Arc Fault Detection: " & Functions.BoolToYesNo(False)
+                                rowt.Afdd &= "Arc Fault Detection: " & ElectricalOMCommon.Functions.BoolToYesNo(False)
                             Else
-                                rowt.Afdd &= "Arc Fault Detection: " & Functions.BoolToYesNo(circ.AFDD)
+                                rowt.Afdd &= "Arc Fault Detection: " & ElectricalOMCommon.Functions.BoolToYesNo(circ.AFDD)
                             End If
                             If i = 1 Then
                                 Dim dbb As db = CType(circ, db)
@@ -237,7 +237,7 @@ Partial Module ReportDataSetFunctions
                                         rowt.UseRCD &= " IΔn: " & dbb.IncomerIDn_RCD & "mA - Delay: " & dbb.IncomerRCDAdjustableSec & " s"
                                     End If
                                 Else
-                                    rowt.UseRCD = "RCD: " & Functions.BoolToYesNo(dbb.useIncomerEarth)
+                                    rowt.UseRCD = "RCD: " & ElectricalOMCommon.Functions.BoolToYesNo(dbb.useIncomerEarth)
                                 End If
                             Else
                                 If circ.use_rcd Then
@@ -246,7 +246,7 @@ Partial Module ReportDataSetFunctions
                                         rowt.UseRCD &= " IΔn: " & circ.IDn_RCD & "mA - Delay: " & circ._RCDAdjustableSec & " s"
                                     End If
                                 Else
-                                    rowt.UseRCD = "RCD: " & Functions.BoolToYesNo(circ.use_rcd)
+                                    rowt.UseRCD = "RCD: " & ElectricalOMCommon.Functions.BoolToYesNo(circ.use_rcd)
                                 End If
                             End If
                             ' Stays Nothing when the device has no settings or an empty settings
@@ -424,7 +424,7 @@ Partial Module ReportDataSetFunctions
             End If
         End If
         row2.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.Cascading) & " report : " & db.Description
-        row2.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        row2.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         row2.Office = main.Options.ProjectInfoControl1.getFirmOffice
         row2.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         row2.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -447,7 +447,7 @@ Partial Module ReportDataSetFunctions
         End If
 
         row.File_label = main.FILENAME_PATH
-        row.License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+        row.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
 
         Dim client1 As String = "Πελάτης: "
         If main.getLangReport = main.EnumLangReport.Polish Then
@@ -455,9 +455,9 @@ Partial Module ReportDataSetFunctions
         ElseIf lang = "_en" Then
             client1 = "Client: "
         End If
-        row.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine _
+        row.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine _
           & client1 _
-          & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+          & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
 
         row.Report_label = reportview.ReportDescription(reportview.EnumReportType.Cascading)
 

@@ -203,7 +203,7 @@ Partial Module ReportDataSetFunctions
 
         Dim lrow As ArcFashDataSet.LabelsRow = CType(dataset.Labels.NewRow, ArcFashDataSet.LabelsRow)
         lrow.File_label = main.FILENAME_PATH
-        lrow.License_label = Functions.ReportLicenseLabel(main.RegulationString)
+        lrow.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString)
         ' This is the default prefix. Only Polish and English override it.
         Dim clientEndNote As String = "Πελάτης: "
         If main.getLangReport = main.EnumLangReport.Polish Then
@@ -213,7 +213,7 @@ Partial Module ReportDataSetFunctions
                 clientEndNote = "Client: "
             End If
         End If
-        lrow.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & clientEndNote & Functions._ProjectData(main).ProjectInfo.GetClientDetail()
+        lrow.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & clientEndNote & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail()
         lrow.Report_label = reportview.ReportDescription(reportview.EnumReportType.ArcFlash)
         dataset.Labels.Rows.Add(lrow)
 

@@ -46,7 +46,7 @@ Partial Module ReportDataSetFunctions
             TopframeRow.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.CablesSchedule) & " report"
         End If
 
-        TopframeRow.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        TopframeRow.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         TopframeRow.Office = main.Options.ProjectInfoControl1.getFirmOffice()
         TopframeRow.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         TopframeRow.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -115,7 +115,7 @@ Partial Module ReportDataSetFunctions
         End If
 
         LabelRow.File_label = main.FILENAME_PATH
-        LabelRow.License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+        LabelRow.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
         Dim client_label As String = "Πελάτης: "
         If main.getLangReport = main.EnumLangReport.Polish Then
             client_label = "Klient: "
@@ -123,7 +123,7 @@ Partial Module ReportDataSetFunctions
             client_label = "Client: "
         End If
         ' The project title and the client line go into one label, separated by a line break.
-        LabelRow.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & client_label & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        LabelRow.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & client_label & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
         If FIRE Then
             LabelRow.Report_label = reportview.ReportDescription(reportview.EnumReportType.CablesInFireConditions)
         ElseIf WithSettings Then
@@ -205,7 +205,7 @@ Partial Module ReportDataSetFunctions
             TopframeRow.Label_Scenario = "Scenario"
         End If
         TopframeRow.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.SPDSchedule) & " report"
-        TopframeRow.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        TopframeRow.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         TopframeRow.Office = main.Options.ProjectInfoControl1.getFirmOffice
         TopframeRow.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         TopframeRow.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -229,14 +229,14 @@ Partial Module ReportDataSetFunctions
         LabelRow.Conductors = If(en, "Conductors", "Αγωγοί")
 
         LabelRow.File_label = main.FILENAME_PATH
-        LabelRow.License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+        LabelRow.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
         Dim client_label As String = "Πελάτης: "
         If main.getLangReport = main.EnumLangReport.Polish Then
             client_label = "Klient: "
         ElseIf en Then
             client_label = "Client: "
         End If
-        LabelRow.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & client_label & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        LabelRow.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & client_label & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
 
         LabelRow.Report_label = reportview.ReportDescription(reportview.EnumReportType.SPDSchedule)
 
@@ -304,7 +304,7 @@ Partial Module ReportDataSetFunctions
             TopframeRow.Label_Scenario = "Scenario"
         End If
         TopframeRow.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.BESSSchedule) & " report"
-        TopframeRow.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        TopframeRow.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         TopframeRow.Office = main.Options.ProjectInfoControl1.getFirmOffice
         TopframeRow.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         TopframeRow.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -328,14 +328,14 @@ Partial Module ReportDataSetFunctions
         LabelRow.RiseLimit = If(en, "Rise limit (%)", "Όριο ανύψωσης (%)")
 
         LabelRow.File_label = main.FILENAME_PATH
-        LabelRow.License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+        LabelRow.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
         Dim client_label As String = "Πελάτης: "
         If main.getLangReport = main.EnumLangReport.Polish Then
             client_label = "Klient: "
         ElseIf en Then
             client_label = "Client: "
         End If
-        LabelRow.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & client_label & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        LabelRow.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & client_label & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
 
         LabelRow.Report_label = reportview.ReportDescription(reportview.EnumReportType.BESSSchedule)
 

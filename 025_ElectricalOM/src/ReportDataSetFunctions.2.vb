@@ -31,7 +31,7 @@ Partial Module ReportDataSetFunctions
             fRow.Label_Scenario = "Scenario"
         End If
         fRow.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.PowerFactor) + " report"
-        fRow.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image)
+        fRow.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image)
         fRow.Office = main.Options.ProjectInfoControl1.getFirmOffice()
         fRow.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         fRow.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -90,7 +90,7 @@ Partial Module ReportDataSetFunctions
         End If
 
         rowL.File_label = main.FILENAME_PATH
-        rowL.License_label = Functions.ReportLicenseLabel(main.RegulationString)
+        rowL.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString)
 
         ' The client prefix defaults to Greek and is replaced only for Polish and English.
         Dim client = "Πελάτης: "
@@ -99,8 +99,8 @@ Partial Module ReportDataSetFunctions
         ElseIf lang = "_en" Then
             client = "Client: "
         End If
-        rowL.Project_label = Functions._ProjectData(main).ProjectInfo.Title + vbNewLine + client +
-                               Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        rowL.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title + vbNewLine + client +
+                               ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
         rowL.Report_label = reportview.ReportDescription(reportview.EnumReportType.PowerFactor)
 
         myData.Labels.Rows.Add(rowL)
@@ -248,15 +248,15 @@ Partial Module ReportDataSetFunctions
         'Fill data in myData
         Dim rowL As ContentReportDataSet.LabelsRow = CType(myData.Labels.NewRow, ContentReportDataSet.LabelsRow)
         rowL.File_label = main.FILENAME_PATH
-        rowL.License_label = Functions.ReportLicenseLabel(main.RegulationString)
+        rowL.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString)
         Dim client = "Πελάτης: "
         If (main.getLangReport() = main.EnumLangReport.Polish) Then
             client = "Klient: "
         ElseIf lang = "_en" Then
             client = "Client: "
         End If
-        rowL.Project_label = Functions._ProjectData(main).ProjectInfo.Title + vbNewLine + client +
-                               Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        rowL.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title + vbNewLine + client +
+                               ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
         rowL.Report_label = reportview.ReportDescription(reportview.EnumReportType.Content)
         myData.Labels.Rows.Add(rowL)
         Return myData
@@ -353,11 +353,11 @@ Partial Module ReportDataSetFunctions
             Row.DocNo_label = "Αρ. μελέτης"
             Row.DocTitle_label = "Τίτλος μελέτης"
         End If
-        Row.copywrite = Functions.ReportLicenseLabel(main.RegulationString)
-        Row.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image)
+        Row.copywrite = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString)
+        Row.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image)
         ' The second logo is set only when an image exists and its checkbox is ticked.
         If main.Options.ProjectInfoControl1.PictureBoxLogo2.Image IsNot Nothing AndAlso main.Options.ProjectInfoControl1.CheckBoxUseLogo2.Checked Then
-            Row.Logo_2 = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo2.Image)
+            Row.Logo_2 = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo2.Image)
         End If
         Row.OfficeCompany = main.Options.ProjectInfoControl1.getFirmOffice()
         Row.OfficeDesigner = main.Options.ProjectInfoControl1.TextBoxDesigner.Text

@@ -94,7 +94,7 @@ Partial Module ReportDataSetFunctions
 
 
             ''# logo
-            HeadData.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image)
+            HeadData.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image)
 
             HeadData.Office = main.Options.ProjectInfoControl1.getFirmOffice
             HeadData.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
@@ -208,7 +208,7 @@ Partial Module ReportDataSetFunctions
             LabelsRow.File_label = main.FILENAME_PATH
 
 
-            LabelsRow.License_label = Functions.ReportLicenseLabel(main.RegulationString)
+            LabelsRow.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString)
 
 
             Dim cust_label As String = "Πελάτης: "
@@ -219,7 +219,7 @@ Partial Module ReportDataSetFunctions
             End If
 
             ' The project title and the client detail are placed on separate lines of one label.
-            LabelsRow.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & cust_label & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+            LabelsRow.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & cust_label & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
 
             If SelectivityCurveReports.CurveReportType.HasValue Then
                 LabelsRow.Report_label = reportview.ReportDescription(SelectivityCurveReports.CurveReportType.Value) & ": " & db.Description
@@ -358,7 +358,7 @@ Partial Module ReportDataSetFunctions
                             Dim bm = New Bitmap(CInt(cmW * 100), CInt(cmH * 100), BitmapWrapper.DefaultPixelFormat)
                             Dim g = Graphics.FromImage(bm)
                             main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.ActiveDoc.Model.RenderToGraphics(g, main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.RenderExtents, bm.Width, bm.Height)
-                            DiscrRow.Curve = Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)
+                            DiscrRow.Curve = ElectricalOMCommon.Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)
                             g.Dispose()
                         End If
 
@@ -523,7 +523,7 @@ Partial Module ReportDataSetFunctions
                                 Dim bm = New Bitmap(CInt(cmW * 100), CInt(cmH * 100), BitmapWrapper.DefaultPixelFormat)
                                 Dim g = Graphics.FromImage(bm)
                                 main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.ActiveDoc.Model.RenderToGraphics(g, main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.RenderExtents, bm.Width, bm.Height)
-                                DiscrRow.Curve = Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)
+                                DiscrRow.Curve = ElectricalOMCommon.Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)
                                 g.Dispose()
                             End If
 
@@ -687,7 +687,7 @@ Partial Module ReportDataSetFunctions
                             Dim bm = New Bitmap(CInt(cmW * 100), CInt(cmH * 100), BitmapWrapper.DefaultPixelFormat)
                             Dim g = Graphics.FromImage(bm)
                             main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.ActiveDoc.Model.RenderToGraphics(g, main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.RenderExtents, bm.Width, bm.Height)
-                            DiscrRow.Curve = Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)
+                            DiscrRow.Curve = ElectricalOMCommon.Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)
                             g.Dispose()
                         End If
 
@@ -849,7 +849,7 @@ Partial Module ReportDataSetFunctions
                         Dim g = Graphics.FromImage(bm)
                         main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.ActiveDoc.Model.RenderToGraphics(g, main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.RenderExtents, bm.Width, bm.Height)
 
-                        DiscrRow.Curve = Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)
+                        DiscrRow.Curve = ElectricalOMCommon.Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)
                         g.Dispose()
 
 
@@ -1285,7 +1285,7 @@ Partial Module ReportDataSetFunctions
                                                 Dim bm = New Bitmap(CInt(1460), CInt(992), BitmapWrapper.DefaultPixelFormat)
                                                 Dim g = Graphics.FromImage(bm)
                                                 main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.ActiveDoc.Model.RenderToGraphics(g, main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.RenderExtents, bm.Width, bm.Height)
-                                                DiscrRow.Curve = Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)
+                                                DiscrRow.Curve = ElectricalOMCommon.Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)
                                                 g.Dispose()
 
                                             End If

@@ -23,7 +23,7 @@ Partial Module ReportDataSetFunctions
         topFrameRow.Label_Engineer = "Designer"
         topFrameRow.Label_Scenario = "Scenario"
         topFrameRow.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.GEMCReaders) + " report"
-        topFrameRow.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        topFrameRow.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         topFrameRow.Office = main.Options.ProjectInfoControl1.getFirmOffice
         topFrameRow.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         topFrameRow.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -46,11 +46,11 @@ Partial Module ReportDataSetFunctions
             .Length = "Length(" + element.ReportLengthUnit + ")"
             .method = "Μethod"
             .File_label = main.FILENAME_PATH
-            .License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+            .License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
             Dim place As String = "Client: "
             ' The project label is two lines: the title, then the client prefix and the client
             ' detail.
-            .Project_label = Functions._ProjectData(main).ProjectInfo.Title + vbCrLf + place + Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+            .Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title + vbCrLf + place + ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
             .Report_label = reportview.ReportDescription(reportview.EnumReportType.CablesSchedule)
         End With
         ds.Labels.Rows.Add(LabelsRow)
@@ -64,7 +64,7 @@ Partial Module ReportDataSetFunctions
         Dim LabelsRow As ContentReportDataSet.LabelsRow = ds.Labels.NewRow
         With LabelsRow
             .File_label = main.FILENAME_PATH
-            .License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+            .License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
             Dim place As String = "Πελάτης: "
             ' Polish is tested first, so a Polish report gets "Klient: " even when lang is "_en".
             If main.getLangReport = ElectricalOM.main.EnumLangReport.Polish Then
@@ -72,7 +72,7 @@ Partial Module ReportDataSetFunctions
             ElseIf Electrical2OMeditionFunctions.lang = "_en" Then
                 place = "Client: "
             End If
-            .Project_label = Functions._ProjectData(main).ProjectInfo.Title + vbCrLf + place + Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+            .Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title + vbCrLf + place + ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
             .Report_label = d.Description
         End With
         ds.Labels.Rows.Add(LabelsRow)

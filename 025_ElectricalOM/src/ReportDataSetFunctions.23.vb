@@ -75,7 +75,7 @@ Partial Module ReportDataSetFunctions
             TopFrameRow.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.MaximumDemand) & " report"
         End If
 
-        TopFrameRow.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        TopFrameRow.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         TopFrameRow.Office = main.Options.ProjectInfoControl1.getFirmOffice
         TopFrameRow.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         TopFrameRow.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -87,7 +87,7 @@ Partial Module ReportDataSetFunctions
         Dim LabelsRow As ActiveSupplyDataSet.LabelsRow = CType(ds.Labels.NewRow, ActiveSupplyDataSet.LabelsRow)
         With LabelsRow
             .File_label = main.FILENAME_PATH
-            .License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+            .License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
             ' Greek is the default prefix when the report is neither Polish nor English.
             Dim s As String = "Πελάτης: "
             If main.getLangReport = main.EnumLangReport.Polish Then

@@ -36,7 +36,7 @@ Partial Module ReportDataSetFunctions
 
         ds.ReportTitle = $"{reportview.ReportDescription(reportview.EnumReportType.BriefCalculations)} report : {db.Description}"
 
-        ds.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        ds.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         ds.Office = main.Options.ProjectInfoControl1.getFirmOffice
         ds.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         ds.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -108,7 +108,7 @@ Partial Module ReportDataSetFunctions
 
         labels.File_label = main.FILENAME_PATH
 
-        labels.License_label = Functions.ReportLicenseLabel(main.RegulationString, False)
+        labels.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, False)
 
         ' The default client tag is Greek; Polish and English replace it.
         Dim clientTag = "Πελάτης: "
@@ -118,7 +118,7 @@ Partial Module ReportDataSetFunctions
             clientTag = "Client: "
         End If
 
-        labels.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & clientTag & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        labels.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & clientTag & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
 
         labels.Report_label = $"{reportview.ReportDescription(reportview.EnumReportType.BriefCalculations)}: {db.Description}"
 

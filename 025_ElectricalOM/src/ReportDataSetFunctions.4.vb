@@ -31,7 +31,7 @@ Partial Module ReportDataSetFunctions
         End If
         ' " report : " stays in English whatever the report language.
         topframerow.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.BTSTapOffSchedule) & " report : " & db.Description
-        topframerow.Logo = FUNCTIONS.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image)
+        topframerow.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image)
         topframerow.Office = main.Options.ProjectInfoControl1.getFirmOffice
         topframerow.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         topframerow.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -109,7 +109,7 @@ Partial Module ReportDataSetFunctions
             LabelsRow.TotalConnected = "Φορτίο συνδεδεμένο(A)"
         End If
         LabelsRow.File_label = main.FILENAME_PATH
-        LabelsRow.License_label = FUNCTIONS.ReportLicenseLabel(main.RegulationString)
+        LabelsRow.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString)
         ' Starts as the Greek prefix. Only a Polish report language or the English edition
         ' replaces it, so a Turkish report also gets this one.
         Dim tt As String = "Πελάτης: "
@@ -119,7 +119,7 @@ Partial Module ReportDataSetFunctions
             tt = "Client: "
         End If
         ' The label has two lines: the project title, then the client prefix and client details.
-        LabelsRow.Project_label = FUNCTIONS._ProjectData(main).ProjectInfo.Title & vbCrLf & tt & FUNCTIONS._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        LabelsRow.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbCrLf & tt & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
         LabelsRow.Report_label = reportview.ReportDescription(reportview.EnumReportType.BTSTapOffSchedule)
         dsBTS.Labels.Rows.Add(LabelsRow)
 
@@ -272,7 +272,7 @@ Partial Module ReportDataSetFunctions
             topframerow.Label_Scenario = "Scenario"
         End If
         topframerow.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.LightingColumnsSchedule) & " report : " & db.Description
-        topframerow.Logo = FUNCTIONS.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image)
+        topframerow.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image)
         topframerow.Office = main.Options.ProjectInfoControl1.getFirmOffice
         topframerow.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         topframerow.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -334,14 +334,14 @@ Partial Module ReportDataSetFunctions
             LabelsRow.CablePoints = "Καλώδια προς τα φωτιστικά:"
         End If
         LabelsRow.File_label = main.FILENAME_PATH
-        LabelsRow.License_label = FUNCTIONS.ReportLicenseLabel(main.RegulationString)
+        LabelsRow.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString)
         Dim tt As String = "Πελάτης: "
         If main.getLangReport = main.EnumLangReport.Polish Then
             tt = "Klient: "
         ElseIf ElectricalOMCommon.Electrical2OMeditionFunctions.lang = "_en" Then
             tt = "Client: "
         End If
-        LabelsRow.Project_label = FUNCTIONS._ProjectData(main).ProjectInfo.Title & vbCrLf & tt & FUNCTIONS._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        LabelsRow.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbCrLf & tt & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
         LabelsRow.Report_label = reportview.ReportDescription(reportview.EnumReportType.LightingColumnsSchedule)
         dsLightingColumns.Labels.Rows.Add(LabelsRow)
 

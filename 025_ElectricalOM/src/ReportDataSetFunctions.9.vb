@@ -71,7 +71,7 @@ Partial Module ReportDataSetFunctions
             newrowT.ReportTitle = reportview.ReportDescription(reportview.EnumReportType.DBLoadSchedule) & " report : " & db.Description
         End If
 
-        newrowT.Logo = Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
+        newrowT.Logo = ElectricalOMCommon.Functions.ImageToByte(main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
         newrowT.Office = main.Options.ProjectInfoControl1.getFirmOffice
         newrowT.Engineer = main.Options.ProjectInfoControl1.TextBoxDesigner.Text
         newrowT.ProjectTitle = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
@@ -181,7 +181,7 @@ Partial Module ReportDataSetFunctions
 
 
         newrow.File_label = main.FILENAME_PATH
-        newrow.License_label = Functions.ReportLicenseLabel(main.RegulationString, True)
+        newrow.License_label = ElectricalOMCommon.Functions.ReportLicenseLabel(main.RegulationString, True)
 
         ' These defaults apply to every language not matched below.
         Dim client_label As String = "Πελάτης: "
@@ -193,7 +193,7 @@ Partial Module ReportDataSetFunctions
             client_label = "Client: "
             location_label = "Location: "
         End If
-        newrow.Project_label = Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & client_label & Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
+        newrow.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & client_label & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
         If with_incomers Then
             ' Only three report kinds have their own label here. ATS, consumption and scenario
             ' reports use the load-schedule wording. The wait-form text follows the same choice.

@@ -320,7 +320,7 @@ Partial Public Class ReportFromExcel
                 Dim p As String
                 p = Electrical2OMeditionFunctions.WORKING_PATH + "FRONTCOVER_EOM.xlsx"
                 Dim reg As Microsoft.Win32.RegistryKey
-                reg = Functions.ValitadeRegistry()
+                reg = ElectricalOMCommon.Functions.ValitadeRegistry()
 
                 ' The cover file comes from the registry value "excel_cover" only when that
                 ' file exists. Otherwise FRONTCOVER_EOM.xlsx in the working path is used.

@@ -154,7 +154,7 @@ Partial Public Class ReportFromExcel
             xx = CoverWorksheet.GetUsedRange
         Else
             Dim filename_cover_excel As String = Electrical2OMeditionFunctions.WORKING_PATH & "FRONTCOVER_EOM.xlsx"
-            Dim reg1 As Microsoft.Win32.RegistryKey = Functions.ValitadeRegistry()
+            Dim reg1 As Microsoft.Win32.RegistryKey = ElectricalOMCommon.Functions.ValitadeRegistry()
             ' The registry path is used only when its file exists. Otherwise the default cover
             ' file in the working path is used.
             If reg1.GetValue("excel_cover") IsNot Nothing AndAlso IO.File.Exists(reg1.GetValue("excel_cover")) Then

@@ -8,7 +8,7 @@ Public Class ReportFromExcelOptions
 
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
 
-        Dim key As Microsoft.Win32.RegistryKey = Functions.ValitadeRegistry()
+        Dim key As Microsoft.Win32.RegistryKey = ElectricalOMCommon.Functions.ValitadeRegistry()
         ' Empty boxes are written too, so a path cleared with an X button is saved as an empty
         ' string rather than left at its old value.
         key.SetValue("excel_swb", TextBoxSWB.Text)
@@ -39,7 +39,7 @@ Public Class ReportFromExcelOptions
 
     Private Sub ReportFromExcelOptions_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim key As Microsoft.Win32.RegistryKey = Functions.ValitadeRegistry()
+        Dim key As Microsoft.Win32.RegistryKey = ElectricalOMCommon.Functions.ValitadeRegistry()
         ' A value is copied only when it exists in the registry. On a first run the boxes keep
         ' their designer defaults, which are empty.
         If key.GetValue("excel_swb") IsNot Nothing Then TextBoxSWB.Text = key.GetValue("excel_swb")
@@ -163,7 +163,7 @@ Public Class ReportFromExcelOptions
 
                 ' The copy in the chosen folder is opened for editing, so the stock template under
                 ' WORKING_PATH stays unchanged.
-                Functions.OpenFileWebSiteProccess(newFilename)
+                ElectricalOMCommon.Functions.OpenFileWebSiteProccess(newFilename)
 
             End If
 

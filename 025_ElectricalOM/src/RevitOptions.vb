@@ -32,7 +32,7 @@ Public Class RevitOptions
 
         ' The registry copy carries this one choice over to projects whose saved value is False;
         ' see the Load handler.
-        Functions.ValitadeRegistry.SetValue("revit_ways_slots", CheckBoxWays.Checked)
+        ElectricalOMCommon.Functions.ValitadeRegistry.SetValue("revit_ways_slots", CheckBoxWays.Checked)
 
         ' This is set on every OK, even when no option changed.
         _main.isSave = "*"
@@ -82,7 +82,7 @@ Public Class RevitOptions
         If Not CheckBoxWays.Checked Then
             Dim value
 
-            value = Functions.ValitadeRegistry.GetValue("revit_ways_slots")
+            value = ElectricalOMCommon.Functions.ValitadeRegistry.GetValue("revit_ways_slots")
 
             If value IsNot Nothing Then
                 CheckBoxWays.Checked = CBool(value)

@@ -27,7 +27,7 @@ Public Class ServerOnLineMsg
     ''' Finish(True) ran.
     ''' </summary>
     Private Sub ServerOnLineMsg_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        Functions.DisableAutoSave = False
+        ElectricalOMCommon.Functions.DisableAutoSave = False
         Timer1.Stop()
         RaiseEvent Resolved(Me, _validated)
     End Sub
@@ -38,7 +38,7 @@ Public Class ServerOnLineMsg
 
     Private Sub ServerOnLineMsg_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Functions.DisableAutoSave = False
+        ElectricalOMCommon.Functions.DisableAutoSave = False
         If force Then
             CanClose = True
             Me.DialogResult = DialogResult.OK
@@ -61,7 +61,7 @@ Public Class ServerOnLineMsg
             interval += 1
             ' AndAlso limits server checks to ticks where interval is a multiple of 10, about
             ' every ten seconds.
-            If interval Mod 10 = 0 AndAlso setOnlineServerSerialLog(Functions.stateVars("serialnumber"), Functions.stateVars("ServerOnlineKey")) = "OK" Then
+            If interval Mod 10 = 0 AndAlso setOnlineServerSerialLog(ElectricalOMCommon.Functions.stateVars("serialnumber"), ElectricalOMCommon.Functions.stateVars("ServerOnlineKey")) = "OK" Then
                 Finish(True)
             End If
         End If
@@ -69,7 +69,7 @@ Public Class ServerOnLineMsg
 
     Private Sub btnRefresh_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
         CanClose = True
-        If setOnlineServerSerialLog(Functions.stateVars("serialnumber"), Functions.stateVars("ServerOnlineKey")) = "OK" Then
+        If setOnlineServerSerialLog(ElectricalOMCommon.Functions.stateVars("serialnumber"), ElectricalOMCommon.Functions.stateVars("ServerOnlineKey")) = "OK" Then
             Finish(True)
         End If
     End Sub

@@ -24,10 +24,10 @@ Public Class SymbolPropertySchematicItems
             If value >= 0 AndAlso _Shape._owner IsNot Nothing Then
                 ' s ties this begin call to the matching end call below; keep the change between
                 ' the two.
-                Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol price", False, s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol price", False, s)
                 _Shape._owner._check_undo()
                 _Shape.Price = value
-                Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(s)
             End If
         End Set
     End Property
@@ -43,10 +43,10 @@ Public Class SymbolPropertySchematicItems
             Dim s As Integer
             ' Nothing is ignored, but an empty string is applied.
             If value IsNot Nothing AndAlso _Shape._label_one IsNot Nothing AndAlso _Shape._owner IsNot Nothing Then
-                Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol label text", False, s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol label text", False, s)
                 _Shape._owner._check_undo()
                 _Shape._apply_label_one(value, True)
-                Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(s)
                 _Shape.Document.Redraw(True)
             End If
         End Set
@@ -63,14 +63,14 @@ Public Class SymbolPropertySchematicItems
             ' Zero or negative heights are ignored, so the getter's 0 for a missing label is never
             ' written back.
             If value > 0 AndAlso _Shape._label_one IsNot Nothing AndAlso _Shape._owner IsNot Nothing Then
-                Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol label size", False, s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol label size", False, s)
                 _Shape._owner._check_undo()
                 _Shape._label_one.Height = value
                 _Shape._label_one.Update()
                 ' The current text is applied again after the height change, passing False where
                 ' the Text setter passes True.
                 _Shape._apply_label_one(_Shape.label_text(), False)
-                Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(s)
                 _Shape.Document.Redraw(True)
             End If
         End Set

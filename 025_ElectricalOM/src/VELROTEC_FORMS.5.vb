@@ -14,6 +14,7 @@ Partial Public Class VELROTEC_FORMS
     Inherits System.Windows.Forms.Form
 
     Friend Supply As ElectricalOMCommon.supply
+    Friend OriginalSupply As ElectricalOMCommon.supply
     Friend new_main As main
     Private panel999999_backroundImage As Bitmap
     Private panel9999_backroundImage As Bitmap

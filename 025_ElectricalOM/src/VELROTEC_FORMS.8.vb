@@ -791,7 +791,7 @@ skip_advanced_functions:
         ' The text is 50 units high and centred at half the width and at Height / 1.65 down (1000
         ' px on a 1650 px panel). It is filled in translucent grey with a silver outline. The
         ' position uses Panel_9999999's size.
-        If Functions.stateVars("LicenseType").Contains("DEMO") Then
+        If ElectricalOMCommon.Functions.stateVars("LicenseType").Contains("DEMO") Then
             Dim sf As New StringFormat
             sf.Alignment = StringAlignment.Center
             sf.LineAlignment = StringAlignment.Center
@@ -807,7 +807,7 @@ skip_advanced_functions:
             g.FillPath(sbrush, gPath)
             g.DrawPath(Pens.Silver, gPath)
 
-        ElseIf Functions.stateVars("LicenseType").Contains("BETA") Then
+        ElseIf ElectricalOMCommon.Functions.stateVars("LicenseType").Contains("BETA") Then
             Dim sf As New StringFormat
             sf.Alignment = StringAlignment.Center
             sf.LineAlignment = StringAlignment.Center

@@ -568,7 +568,7 @@ Partial Public Class VELROTEC_FORMS_17
 
                 ' The licence check runs after the printer dialog, so DEMO and BETA licences can
                 ' open it, but nothing is sent to the printer.
-                If Functions.stateVars("LicenseType") = "DEMO" Or Functions.stateVars("LicenseType") = "BETA" Then
+                If ElectricalOMCommon.Functions.stateVars("LicenseType") = "DEMO" Or ElectricalOMCommon.Functions.stateVars("LicenseType") = "BETA" Then
                     MessageBox.Show("Η εκτύπωση είναι απενεργοποιημένη", "Δοκιμαστική άδεια χρήσης", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
                     Me.multiplePages = False
@@ -645,11 +645,11 @@ Partial Public Class VELROTEC_FORMS_17
             ' Label75, 2 pixels below the label top.
             If printTick Then
 
-                graphics.DrawString(Functions.TickSymbol(), New Font("Arial", 12, FontStyle.Regular), Brushes.Black, Me.Label76.Left, Me.Label76.Top + 2)
+                graphics.DrawString(ElectricalOMCommon.Functions.TickSymbol(), New Font("Arial", 12, FontStyle.Regular), Brushes.Black, Me.Label76.Left, Me.Label76.Top + 2)
 
             Else
 
-                graphics.DrawString(Functions.TickSymbol(), New Font("Arial", 12, FontStyle.Regular), Brushes.Black, Me.Label75.Left, Me.Label75.Top + 2)
+                graphics.DrawString(ElectricalOMCommon.Functions.TickSymbol(), New Font("Arial", 12, FontStyle.Regular), Brushes.Black, Me.Label75.Left, Me.Label75.Top + 2)
 
             End If
         End If

@@ -76,7 +76,7 @@ Partial Public Class VELROTEC_FORMS_17
 
         ' Auto-save is switched back on before any early return, so every close path restores it.
         ' This includes Cancel, which keeps the form open with auto-save on.
-        Functions.DisableAutoSave = False
+        ElectricalOMCommon.Functions.DisableAutoSave = False
 
         ' When okcancelClicked is set, the prompt is skipped and DialogResult is left unchanged.
         If okcancelClicked Then Return

@@ -590,4 +590,7 @@ Partial Public Class VoltageDropDataSet
             End Get
         End Property
     End Class
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub DBRowChangeEventHandler(ByVal sender As Object, ByVal e As DBRowChangeEvent)
 End Class

@@ -196,7 +196,7 @@ Partial Public Class editsupply
         Dim blockName As String = "source_transformer_centre_tap"
         ' Swaps only between these two names. A symbol with any other name is left as it is.
         If supply.IsSplitPhase() AndAlso supply.SupplySymbolName = fullName Then
-            supply.SupplySymbolName = PelmeRa.Layouts.CentreTapTransformer.EnsureCentreTapBlock(Functions._ActiveDoc(), fullName, blockName)
+            supply.SupplySymbolName = PelmeRa.Layouts.CentreTapTransformer.EnsureCentreTapBlock(ElectricalOMCommon.Functions._ActiveDoc(), fullName, blockName)
         ElseIf Not supply.IsSplitPhase() AndAlso supply.SupplySymbolName = blockName Then
             supply.SupplySymbolName = fullName
         End If

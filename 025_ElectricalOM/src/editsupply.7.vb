@@ -5,13 +5,13 @@ Partial Public Class editsupply
 
     Private Sub editsupply_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
-        Functions.DisableAutoSave = True
+        ElectricalOMCommon.Functions.DisableAutoSave = True
         ' load_flag stays 0 while values are copied into controls and becomes 1 only near the end
         ' of loading.
         load_flag = 0
 
         ' This exit comes before SuspendLayout, so there is no layout suspension left to resume.
-        If Not Functions.stateVars("IsReg") Then
+        If Not ElectricalOMCommon.Functions.stateVars("IsReg") Then
             _MainForm.Close()
             Me.Close()
             Exit Sub

@@ -29,15 +29,6 @@ Partial Public Module load_data
         Next
     End Sub
 
-    Public Enum InstallationMethodComplyEnum
-        R_522_6_201
-        R_522_6_202
-        R_522_6_203
-        R_522_6_204
-        IEC_60364_522_6
-        R_522_8_10
-        IEC_60364_522_8_10
-    End Enum
 
 
     Function InstallationMethodComplyEnumToString(ByVal c As InstallationMethodComplyEnum) As String

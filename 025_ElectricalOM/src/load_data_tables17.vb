@@ -39,4 +39,17 @@ Partial Module load_data_tables17
         TABLES(codeB).ITEM(Method & "/" & TABLES(codeA).item(Method).item(i)).add(Math.Round(x * multiplier, 4))
         i = i + 1
     End Sub
+    ''' <summary>
+    ''' The forms the MidaTra cable tables call: one voltage-drop value (mV/A/m) per size, taken as
+    ''' the resistive part with no reactance, or r and x with no multiplier.
+    ''' </summary>
+    Friend Sub AddVd(ByVal TABLES As Hashtable, ByVal codeA As String, ByVal codeB As String, ByVal Method As String, ByRef i As Integer, ByVal vd As Double)
+        AddVd(TABLES, codeA, codeB, Method, i, vd, 0)
+    End Sub
+    Friend Sub AddVdOther(ByVal TABLES As Hashtable, ByVal codeA As String, ByVal codeB As String, ByVal Method As String, ByRef i As Integer, ByVal vd As Double)
+        AddVdOther(TABLES, codeA, codeB, Method, i, vd, 0, 1)
+    End Sub
+    Friend Sub AddVdOther(ByVal TABLES As Hashtable, ByVal codeA As String, ByVal codeB As String, ByVal Method As String, ByRef i As Integer, ByVal r As Double, ByVal x As Double)
+        AddVdOther(TABLES, codeA, codeB, Method, i, r, x, 1)
+    End Sub
 End Module

@@ -7,7 +7,7 @@ Partial Public Class main
     ''' Builds a hover tip for supply, board and load nodes in English or Greek. The tip is
     ''' shown only while the show-tip button is checked.
     ''' </summary>
-    Private Sub TreeView1_enter(sender As Object, e As TreeNodeMouseHoverEventArgs) Handles TreeView1.NodeMouseHover
+    Private Sub TreeView1_enter(sender As Object, e As TreeNodeMouseHoverEventArgs) Handles _TreeView1.NodeMouseHover
         Dim showExtraInfo As Boolean = False
         Try
             ' The tip is deactivated before anything else. Every early exit, every node type

@@ -14,7 +14,6 @@ Partial Public Class main
     Implements IUndoRedo
     Implements IUndoHistoryOwner
 
-    Public ReadOnly Property TreeView1 As TreeView
 
 
 #Region "Swap"

@@ -353,9 +353,9 @@ Partial Public Class main
                     ElseIf record.InstallRight Then
                         ' This flag is shared and holds for every caller, so it must be reset on
                         ' the normal path and on failure alike.
-                        Functions.SkipRaiseDrawConductor = True
+                        ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
                         rootptr._install_coupling_switboard_standalone(start_board, True, record.Section)
-                        Functions.SkipRaiseDrawConductor = False
+                        ElectricalOMCommon.Functions.SkipRaiseDrawConductor = False
                     Else
                         rootptr._install_coupling_switboard_standalone(start_board, False, record.Section)
                     End If
@@ -363,7 +363,7 @@ Partial Public Class main
                 Catch
                     ' Without this reset, conductor drawing would stay suppressed after a failed
                     ' install; the exception is then passed on unchanged.
-                    Functions.SkipRaiseDrawConductor = False
+                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = False
                     Throw
                 End Try
                 installed.Add(sec)

@@ -28,7 +28,6 @@ Partial Public Class main
     Implements Undo.IUndoRedo
     Implements Undo.IUndoHistoryOwner
 
-    Public ReadOnly Property TreeView1 As Tree.TreeView
 
     ''' <summary>
     ''' Maps each element carrying a compared Cable ID to the warning text shown for it

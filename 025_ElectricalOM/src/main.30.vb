@@ -55,10 +55,10 @@ Partial Public Class main
                 _install_copied_supplies(recorded.Section)
                 'next bit to couple the board with its section
                 'do not place the next overflown drawings
-                Dim skip_raise_draw_conductor As Boolean = Functions.SkipRaiseDrawConductor
+                Dim skip_raise_draw_conductor As Boolean = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
                 ' The previous flag value is kept and restored in the Finally block, so a caller
                 ' that had already set it keeps its setting.
-                Functions.SkipRaiseDrawConductor = True
+                ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
 
                 ' Layout stays disabled while one board is installed next to the other. Both
                 ' handlers and the root layout are restored in the Finally block, even if the
@@ -92,7 +92,7 @@ Partial Public Class main
                         section_layout.EnableLayoutHandlerAfter(section_layout_handler)
                     End If
                     _schematics_control._ptr_root.EnableLayout(disabled_layout)
-                    Functions.SkipRaiseDrawConductor = skip_raise_draw_conductor
+                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = skip_raise_draw_conductor
                 End Try
 
             End If

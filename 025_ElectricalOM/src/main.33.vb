@@ -11,7 +11,6 @@ Partial Public Class main
     Inherits System.Windows.Forms.Form
     Implements ElectricalOMCommon.Undo.IUndoRedo, ElectricalOMCommon.Undo.IUndoHistoryOwner
 
-    Public WithEvents TreeView1 As ElectricalOMCommon.Tree.TreeView
 
     Private Sub _redraw_conductors_not_starting_on_their_board(node As Tree.TreeNode, depth As Integer)
         ' Re-draws the conductors TERMINATING on `node`'s board from their source when the source

@@ -15,7 +15,6 @@ Partial Public Class main
     Implements IUndoRedo, IUndoHistoryOwner
 
 
-    Public WithEvents _schematics_control As PelmeRa.SchematicsControl
 
     ''' <summary>
     ''' copies the given db node

@@ -102,7 +102,7 @@ Partial Public Class main
 		' attached when the node copies the source.
 		to_node._mirror(from_node)
 
-		Functions._apply_unique_id(to_node)
+		ElectricalOMCommon.Functions._apply_unique_id(to_node)
 		_note_copied_from(to_node, from_node)
 		_carry_straightened(to_node, from_node)
 
@@ -289,7 +289,7 @@ Partial Public Class main
 
 		to_node._mirror(from_node)
 
-		Functions._apply_unique_id(to_node)
+		ElectricalOMCommon.Functions._apply_unique_id(to_node)
 		_note_copied_from(to_node, from_node)
 		_carry_straightened(to_node, from_node)
 		PelmeRa.RootContainer._make_conductors_non_manualmode(TryCast(to_node.ExtendedTag, CircuitOM))

@@ -17,7 +17,7 @@ Partial Public Class main
 #Region "Paste Handlers"
 
 
-    Sub PasteToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles PasteToolStripMenuItem.Click, ToolStripMenuItemPateMenu.Click, TreeView1.PasteToolStripMenuItem
+    Sub PasteToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles PasteToolStripMenuItem.Click, ToolStripMenuItemPateMenu.Click, _TreeView1.PasteToolStripMenuItem
 
         ' idx is declared at method scope so the EndUndo after the Try sees the value set by
         ' whichever branch called BeginUndo.

@@ -54,7 +54,7 @@ Partial Public Class main
     ''' This handler copies only the node itself, without its child nodes. For any other node type,
     ''' _out is left as passed in.
     ''' </summary>
-    Public Sub _copy_any_handler(ByVal obj As TreeNode, ByRef _out As TreeNode) Handles TreeView1._NeedCopy
+    Public Sub _copy_any_handler(ByVal obj As TreeNode, ByRef _out As TreeNode) Handles _TreeView1._NeedCopy
         If obj.TreeNodeType = TreeNode.EnumTreeNodeType.power_supply Then
             _out = copy_supply(obj, False, False, Nothing, False)
         ElseIf obj.TreeNodeType = TreeNode.EnumTreeNodeType.db Then

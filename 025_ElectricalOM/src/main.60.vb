@@ -388,7 +388,7 @@ Partial Public Class main
         End If
 
         GlobalData._flag_undo_under_auto_import = False
-        Functions.SkipRaiseDrawConductor = False
+        ElectricalOMCommon.Functions.SkipRaiseDrawConductor = False
 
         If Not TreeView1 Is Nothing Then
             '§This also restores current order

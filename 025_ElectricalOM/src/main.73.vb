@@ -381,7 +381,7 @@ Partial Public Class main
         ' simply not persist.
         Try
             Dim regKey As RegistryKey
-            regKey = Functions.ValitadeRegistry()
+            regKey = ElectricalOMCommon.Functions.ValitadeRegistry()
             regKey.SetValue("schematic_grid", panGrid.Checked)
             regKey.Close()
         Catch ex As Exception

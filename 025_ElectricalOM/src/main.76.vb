@@ -133,9 +133,6 @@ Partial Public Class main
         Next
     End Sub
 
-    Private Sub _needs_removal_handler(ByVal parent_node As ElectricalOMCommon.Tree.TreeNode, ByVal Rnode As ElectricalOMCommon.Tree.TreeNode) Handles _TreeView1.NeedsRemoval
-    End Sub
-
     Private Sub ToolStripButtonPaletteOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonPaletteOptions.Click
         _schematics_control.PaletteOptions()
     End Sub

@@ -272,10 +272,6 @@ Partial Public Class main
     End Sub
 #End Region
 
-    Private Sub _circuit_needs_special_treatment(_circuit As Object) Handles _TreeView1.NeedsSpecialTreatment
-
-    End Sub
-
     Public Sub _reset_tab_control_selected_index()
         Try
             ' An error from setting the stored index, for example when it no longer fits the tab

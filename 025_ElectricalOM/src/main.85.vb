@@ -409,10 +409,6 @@ Partial Public Class main
         RCDClassTypeGuide.ShowDialog(Me)
     End Sub
 
-    Private Sub _floating_menu_item_clicked_handler(sender As Object, e As EventArgs) Handles FloatingToolStripMenuItem.Click
-
-    End Sub
-
     Private Sub LockProjectToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LockProjectToolStripMenuItem.Click
 
         If ProjectData.LockPassword IsNot Nothing AndAlso ProjectData.LockPassword.Length > 0 Then

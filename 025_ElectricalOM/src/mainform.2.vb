@@ -7,6 +7,7 @@ Partial Public Class mainform
 
     Public Sub New()
         InitializeComponent()
+        Functions._MainForm = Me
     End Sub
 
     Private Sub _add_boq_export_menu(ByVal sender As Object, ByVal e As EventArgs)

@@ -236,7 +236,7 @@ Partial Public Class mainform
         End If
     End Function
 
-    Friend Sub ShowNewForm(sender As Object, e As EventArgs)
+    Friend Sub ShowNewForm(sender As Object, e As EventArgs) Handles NewFileToolStripMenuItem.Click, NewToolStripButton.Click, NewToolStripMenuItem.Click
         If CheckNewMainError() Then Exit Sub
         Cursor = Cursors.WaitCursor
         ForceClose = False

@@ -42,13 +42,12 @@ Partial Public Class mainform
 
 
 
-    Public Property ActiveMain As main
 #End Region
 
 #Region "Open,close,new,page setup etc..."
 
 
-    Private Sub SaveAsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub SaveAsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
         Dim openFileDialog1 As New SaveFileDialog()
 
         Try
@@ -107,7 +106,7 @@ Partial Public Class mainform
         End If
     End Sub
 
-    Private Sub ExitToolsStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolsStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         Me.Close()
     End Sub
 
@@ -117,16 +116,16 @@ Partial Public Class mainform
     End Sub
     Private Sub PasteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
-    Private Sub CascadeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CascadeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CascadeToolStripMenuItem.Click
         Me.LayoutMdi(MdiLayout.Cascade)
     End Sub
-    Private Sub TileVerticalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TileVerticalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TileVerticalToolStripMenuItem.Click
         Me.LayoutMdi(MdiLayout.TileVertical)
     End Sub
-    Private Sub TileHorizontalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TileHorizontalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TileHorizontalToolStripMenuItem.Click
         Me.LayoutMdi(MdiLayout.TileHorizontal)
     End Sub
-    Private Sub CloseAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CloseAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseAllToolStripMenuItem.Click
         ' Close all child forms of the parent.
         For Each ChildForm As Form In Me.MdiChildren
             ChildForm.Close()
@@ -193,10 +192,6 @@ Partial Public Class mainform
 
         Return bytIV
     End Function
-    Private Enum CryptoAction
-        ActionEncrypt = 1
-        ActionDecrypt = 2
-    End Enum
 
 
     Private Sub EncryptOrDecryptFile(ByVal strInputFile As String, ByVal strOutputFile As String,

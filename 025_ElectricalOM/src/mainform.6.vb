@@ -424,7 +424,7 @@ Partial Public Class mainform
     ''' <summary>
     ''' Menu save: manual, no autosave target, keeps the existing ProjectID.
     ''' </summary>
-    Friend Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Friend Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveFileToolStripMenuItem.Click, SaveToolStripButton.Click
         Call save(False, Nothing, False)
     End Sub
 #Region "OStypeversion"

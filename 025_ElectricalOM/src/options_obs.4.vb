@@ -49,7 +49,7 @@ Partial Public Class options_obs
         End If
 
         ' An EDUCATION licence removes TabPage3 and TabPage12 before any values are loaded.
-        If Functions.stateVars("LicenseType") = "EDUCATION" Then
+        If ElectricalOMCommon.Functions.stateVars("LicenseType") = "EDUCATION" Then
             TabControl1.TabPages.Remove(TabPage3)
             TabControl2.TabPages.Remove(TabPage12)
         End If
@@ -89,7 +89,7 @@ Partial Public Class options_obs
             ' already read, and applies the defaults in the Catch instead. GetValue returns
             ' Nothing for a missing value, and each assignment converts that value to the
             ' variable's type.
-            Dim regKey As Microsoft.Win32.RegistryKey = Functions.getRegistryKey("Options")
+            Dim regKey As Microsoft.Win32.RegistryKey = ElectricalOMCommon.Functions.getRegistryKey("Options")
             DEFAULT_NAME = regKey.GetValue("EngName")
             DEFAULT_FILENAME_LOGO = regKey.GetValue("LogoDir")
             CheckBox1.Checked = regKey.GetValue("useLogo")

@@ -46,7 +46,7 @@ Private Sub ToolStripButtonDoc_Click(ByVal sender As Object, ByVal e As EventArg
             ToolStripButtonGenerateReports_Click(sender, e)
             If MessageBox.Show("Open the file?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
-                Functions.OpenFileWebSiteProccess(sfd.FileName)
+                ElectricalOMCommon.Functions.OpenFileWebSiteProccess(sfd.FileName)
 
             End If
         End If
@@ -103,7 +103,7 @@ Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles Too
             DocExport = True
             ToolStripButtonGenerateReports_Click(sender, e)
             If MessageBox.Show("Open the file?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                Functions.OpenFileWebSiteProccess(sfd.FileName)
+                ElectricalOMCommon.Functions.OpenFileWebSiteProccess(sfd.FileName)
             End If
         End If
 

@@ -14,7 +14,7 @@ Imports System.ComponentModel
 Imports DevExpress.Spreadsheet
 Imports System.Net.WebRequestMethods
 
-Namespace Global.MidaTra
+Namespace Global.ElectricalOM
 Partial Public Class CircuitDetailsDataGrids
     Inherits System.Windows.Forms.UserControl
 
