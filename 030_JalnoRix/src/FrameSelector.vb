@@ -44,7 +44,7 @@ Public Class FrameSelector
             ' passed in.
             _block = _block.Clone(_block.Document)
 
-            SetProjectInfoToFrameBlock(_plan._main, DrawingCommands.ModuleParentEnum.planDesign, _block, "1", "2", "3", Nothing)
+            SetProjectInfoToFrameBlock(_plan._main, DrawingCommands.ModuleParentEnum.Plan, _block, "1", "2", "3", Nothing)
             setFrameToPic(_block.ToDocument, PictureBox1)
         End If
     End Sub
@@ -96,7 +96,7 @@ Public Class FrameSelector
                     _block = cop
                     _block.XProperties("system") = False
                 End If
-                If p IsNot Nothing AndAlso p._main IsNot Nothing Then SetProjectInfoToFrameBlock(p._main, DrawingCommands.ModuleParentEnum.planDesign, cop, "1", "2", "3", Nothing)
+                If p IsNot Nothing AndAlso p._main IsNot Nothing Then SetProjectInfoToFrameBlock(p._main, DrawingCommands.ModuleParentEnum.Plan, cop, "1", "2", "3", Nothing)
                 setFrameToPic(cop.ToDocument, picturebox)
             End If
         End If
@@ -109,7 +109,7 @@ Public Class FrameSelector
         Dim _frame_box_new_file As vdBlock = docComponent.Document.Blocks.FindName("_frame_box")
         ' Points at the block inside the freshly opened library document, not a copy.
         _block = _frame_box_new_file
-        SetProjectInfoToFrameBlock(_plan._main, DrawingCommands.ModuleParentEnum.electricalDie, _frame_box_new_file, "1", "2", "3", Nothing)
+        SetProjectInfoToFrameBlock(_plan._main, DrawingCommands.ModuleParentEnum.Plan, _frame_box_new_file, "1", "2", "3", Nothing)
         setFrameToPic(_frame_box_new_file.ToDocument, PictureBox1)
     End Sub
 
@@ -210,7 +210,7 @@ Public Class FrameSelector
                     _dictionary.Add(att.Key, (att.Value, Nothing, False, 0))
                 End If
             Next
-            _CustAttrEditor.AttrEditor.Mode = CustomAttributesEditor.AttributesEditorMode.cTextBox
+            _CustAttrEditor.AttrEditor.Mode = CustomAttributesEditor.AttributesEditorMode.LocalEdit
             _CustAttrEditor.AttrEditor._attributes = _dictionary
             _CustAttrEditor.AttrEditor.Pages = _layers
             ' Opens the editor on the layer whose GUID matches the selected layer.

@@ -151,7 +151,7 @@ Partial Public Class LayersTree
 
         l.XProperties("PrintWeight") = VdConstLineWeight.LnWt000
         l.XProperties("PrintColor") = New vdColor(Color.Gray)
-        l.XProperties("FrameName") = "_frame_box_" & Functions.getGUID(False)
+        l.XProperties("FrameName") = "_frame_box_" & ElectricalOMCommon.Functions.getGUID(False)
         l.XProperties("DocNo") = ""
         l.XProperties("SheetNo") = ""
         l.XProperties("SkipPrint") = False
@@ -224,7 +224,7 @@ Partial Public Class LayersTree
         l.XProperties("VisibleAlways") = False
         l.XProperties("HideInfoBlock") = False
         l.XProperties("HideScale") = False
-        l.XProperties("FrameName") = "_frame_box_" & Functions.getGUID(False)
+        l.XProperties("FrameName") = "_frame_box_" & ElectricalOMCommon.Functions.getGUID(False)
 
         l.XProperties("FrameStyleName") = Me.Plan._main.Options.DefaultFrameName
         Dim frame_block As vdBlock = Library.getDefaultFrameBlockShared(CStr(l.XProperties("FrameStyleName")))

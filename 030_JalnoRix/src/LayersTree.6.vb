@@ -211,7 +211,7 @@ Partial Public Class LayersTree
             ' no undo step.
             ActiveDoc.UndoHistory.PushEnable(False)
 
-            SetProjectInfoToFrameBlock(Plan._Main, DrawingCommands.ModuleParentEnum.LayersTree, fb, GetPageName, l.XProperties("DocNo"), l.XProperties("SheetNo"), l.XProperties("Layer_GUID"))
+            SetProjectInfoToFrameBlock(Plan._Main, DrawingCommands.ModuleParentEnum.Plan, fb, GetPageName, l.XProperties("DocNo"), l.XProperties("SheetNo"), l.XProperties("Layer_GUID"))
 
             ActiveDoc.UndoHistory.PopEnable()
 

@@ -464,7 +464,7 @@ Partial Public Class LayersTree
                 If Plan.LayersTree1.SelectedLayer.XProperties.Item("Layer_GUID") IsNot Nothing Then
                     GUID = CStr(Plan.LayersTree1.SelectedLayer.XProperties.Item("Layer_GUID"))
                 End If
-                DrawingFunctions.SetProjectInfoToFrameBlock(Plan._main, Plan.ParentEnum, b, GetPageName, (CStr(l.XProperties.Item("DocNo"))), (CStr(l.XProperties.Item("SheetNo"))), GUID)
+                DrawingFunctions.SetProjectInfoToFrameBlock(Plan._main, DrawingCommands.ModuleParentEnum.Plan, b, GetPageName, (CStr(l.XProperties.Item("DocNo"))), (CStr(l.XProperties.Item("SheetNo"))), GUID)
 
             End If
             ActiveDoc.Blocks.Add(b)

@@ -14,11 +14,6 @@ Partial Public Class PlanDesign
 
 #Region "Fields"
 
-    ''' <summary>
-    ''' Besides its name, this value scales how many points AlignBlockToCurve samples. A circle of
-    ''' radius 3 units (UnitFactor 1) gets 3 / 1 * 20 = 60 points.
-    ''' </summary>
-    Public Const SlowLoadSeconds As Double = 20
 
     ' for right click copy- paste
 

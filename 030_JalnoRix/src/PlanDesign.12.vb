@@ -95,7 +95,7 @@ Partial Public Class PlanDesign
 			' throws.
 			ActiveDoc.UndoHistory.PushEnable(False)
 			Try
-				Dim _printSymbolColor = DefaultSymbolPropertiesPlan.getOption(DefaultSymbolPropertiesPlan.CADPlanDefaultSymbolOptions.PrintSymbolColor)
+				Dim _printSymbolColor = DefaultSymbolPropertiesPlan.getOption(DefaultSymbolPropertiesPlan.CADPlanDefaultSymbolOptions.CheckBoxPrintColor)
 				If _printSymbolColor IsNot Nothing AndAlso CBool(_printSymbolColor) Then
 
 					If TypeOf obj Is BaseSymbol Then

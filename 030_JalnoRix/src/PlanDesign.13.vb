@@ -252,7 +252,7 @@ Partial Public Class PlanDesign
                 End If
 
                 Try
-                    Dim val As Object = DefaultSymbolPropertiesPlan.getOption(DefaultSymbolPropertiesPlan.CADPlanDefaultSymbolOptions.PrintInColors)
+                    Dim val As Object = DefaultSymbolPropertiesPlan.getOption(DefaultSymbolPropertiesPlan.CADPlanDefaultSymbolOptions.CheckBoxPrintColor)
                     If val IsNot Nothing Then
                         If CBool(val) Then
                             Dim stg As New SymbolFigureItem(SymbolInsertedVDF, SymbolsLibrary)

@@ -26,8 +26,6 @@ Partial Public Class PlanDesign
     Inherits UserControl
     Implements ElectricalOMCommon.IViewportHost
 
-    Public Property _underXrefLayers As vdInsert
-
     ''' <summary>
     ''' Filter index 0 shows everything, and architecture symbols are always shown whatever the
     ''' filter. Indexes 5 and 6 are exact opposites: 5 shows only symbols whose non-empty group

@@ -189,7 +189,7 @@ Partial Public Class PlanDesign
 
                 ' Autosave is suspended for every action except the action manager. ActionFinish,
                 ' ActionEnd and ActionError each turn it back on.
-                If actionName <> "BaseAction_ActionManager" Then Functions.DisableAutoSave = True
+                If actionName <> "BaseAction_ActionManager" Then ElectricalOMCommon.Functions.DisableAutoSave = True
                 OnActionGeneral = True
                 NoMenu = True
                 _DrawingCommands.SetOsnaps()
@@ -200,12 +200,12 @@ Partial Public Class PlanDesign
 
     End Sub
     Private Sub ActiveDoc_ActionFinish(ByVal sender As Object, ByVal action As Object) Handles ActiveDoc.ActionFinish
-        Functions.DisableAutoSave = False
+        ElectricalOMCommon.Functions.DisableAutoSave = False
         OnActionGeneral = False
     End Sub
 
     Private Sub ActiveDoc_ActionEnd(ByVal sender As Object, ByVal actionName As String) Handles ActiveDoc.ActionEnd
-        Functions.DisableAutoSave = False
+        ElectricalOMCommon.Functions.DisableAutoSave = False
         UnderPolylineAction = False
         'check if cut wire, must break another wire
         If actionName.ToLower.Contains("move") OrElse actionName.ToLower.Contains("rotate") Then
@@ -246,7 +246,7 @@ Partial Public Class PlanDesign
     End Sub
 
     Private Sub ActiveDoc_ActionError(ByVal sender As Object, ByVal actionName As String) Handles ActiveDoc.ActionError
-        Functions.DisableAutoSave = False
+        ElectricalOMCommon.Functions.DisableAutoSave = False
         OnActionGeneral = False
 
     End Sub
@@ -262,10 +262,10 @@ Partial Public Class PlanDesign
         If LayersTree1.TreeView1.Nodes.Count = 0 Then Return Nothing
         ' Undo is disabled while the temporary rectangle, the precision change and the grid toggle
         ' happen. Both return paths pop it again.
-        ActiveDoc.UndoHistory.PushEnable(False) : Dim b As Boolean = ActiveDoc.Background
+        ActiveDoc.UndoHistory.PushEnable(False) : Dim b As Color = ActiveDoc.Background
         If LayersTree1.TreeView1.SelectedNode Is Nothing Then LayersTree1.TreeView1.SelectedNode = LayersTree1.TreeView1.Nodes.Item(0)
         LayersTree1.UpdateFrame(LayersTree1.TreeView1.SelectedNode.Tag)
-        Dim File As String = Directories.Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf"
+        Dim File As String = Directories.Dir.Reporting.ToString & ElectricalOMCommon.Functions.getGUID(False) & ".pdf"
         Dim pObj As vdPrint = New vdPrint
         Call pObj.SetUnRegisterDocument(ActiveDoc)
         Call pObj.SetLayout(ActiveDoc.Model)

@@ -288,7 +288,7 @@ Partial Public Class PlanDesign
                     ' Any exception from the default-option lookup is ignored, and the symbol
                     ' keeps the colour settings made above.
                     Try
-                        Dim DefaultPrintSymbolColor = MidaTraCommon.DefaultSymbolPropertiesPlan.getOption(MidaTraCommon.DefaultSymbolPropertiesPlan.CADPlanDefaultSymbolOptions.PrintSymbolColor)
+                        Dim DefaultPrintSymbolColor = MidaTraCommon.DefaultSymbolPropertiesPlan.getOption(MidaTraCommon.DefaultSymbolPropertiesPlan.CADPlanDefaultSymbolOptions.CheckBoxPrintColor)
 
 
                         If Not DefaultPrintSymbolColor Is Nothing AndAlso DefaultPrintSymbolColor Then

@@ -205,7 +205,7 @@ Partial Public Class PlanDesign
                     End If
                 End If
                 Try
-                    Dim optionPrintColor As Object = ElectricalOMCommon.DefaultSymbolPropertiesPlan.getOption(ElectricalOMCommon.DefaultSymbolPropertiesPlan.CADPlanDefaultSymbolOptions.PRINT_COLOR_PLAN)
+                    Dim optionPrintColor As Object = ElectricalOMCommon.DefaultSymbolPropertiesPlan.getOption(ElectricalOMCommon.DefaultSymbolPropertiesPlan.CADPlanDefaultSymbolOptions.CheckBoxPrintColor)
                     If optionPrintColor IsNot Nothing AndAlso optionPrintColor Then
                         Dim fig As New Figure(blk)
                         fig.PrintSymbolColor = True

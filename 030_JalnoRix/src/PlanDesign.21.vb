@@ -73,8 +73,8 @@ Partial Public Class PlanDesign
 
                 ' A cable node only takes the total length. type 2 or a zero length leaves it
                 ' untouched and falls through to False.
-                If scir.CircuitNameToNode.Item(SG.Group.Name).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Cable Then
-                    Dim db1 As ElectricalOMCommon.CircuitDatabase = scir.CircuitNameToNode.Item(SG.Group.Name)
+                If scir.CircuitNameToNode.Item(SG.Group.Name).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
+                    Dim db1 As ElectricalOMCommon.db = scir.CircuitNameToNode.Item(SG.Group.Name)
 
                     If db1 Is Nothing Then Return False
 
@@ -96,7 +96,7 @@ Partial Public Class PlanDesign
                         Return True
 
                     End If
-                ElseIf scir.CircuitNameToNode.Item(SG.Group.Name).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Circuit Then
+                ElseIf scir.CircuitNameToNode.Item(SG.Group.Name).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Then
                     Dim f As ElectricalOMCommon.element = scir.CircuitNameToNode.Item(SG.Group.Name)
 
                     If Not f Is Nothing Then
@@ -357,13 +357,13 @@ Partial Public Class PlanDesign
 
         If (fileName.EndsWith(".dwg", True, Globalization.CultureInfo.InvariantCulture)) Then
             ' DGN files go through the same conversion call as DWG.
-            success = MiviTro.Serialize.vdxFcnv.ConversionUtilities.OpenDwg(doc, fileName)
+            success = vdxFcnv.ConversionUtilities.OpenDwg(doc, fileName)
             Return
         End If
 
 
         If (fileName.EndsWith(".dgn", True, Globalization.CultureInfo.InvariantCulture)) Then
-            success = MiviTro.Serialize.vdxFcnv.ConversionUtilities.OpenDwg(doc, fileName)
+            success = vdxFcnv.ConversionUtilities.OpenDwg(doc, fileName)
             Return
         End If
 
@@ -393,14 +393,14 @@ Partial Public Class PlanDesign
 
         If (fileName.EndsWith(".dwg", StringComparison.CurrentCultureIgnoreCase)) Then
 
-            success = MiviTro.Serialize.vdxFcnv.ConversionUtilities.SaveDwg(doc, fileName)
+            success = vdxFcnv.ConversionUtilities.SaveDwg(doc, fileName)
 
             Return
         End If
 
         If (fileName.EndsWith(".dgn", StringComparison.CurrentCultureIgnoreCase)) Then
 
-            success = MiviTro.Serialize.vdxFcnv.ConversionUtilities.SaveDwg(doc, fileName)
+            success = vdxFcnv.ConversionUtilities.SaveDwg(doc, fileName)
 
             Return
         End If

@@ -19,7 +19,7 @@ Partial Public Class PlanDesign
    Implements ElectricalOMCommon.IViewportHost
 
 #Region " Private Members "
-   Public Sub genErrExp(ByVal sender As Object, ByVal Membername As String, ByVal errormessage As String) Implements ElectricalOMCommon.IViewportHost.genErrExp
+   Public Sub genErrExp(ByVal sender As Object, ByVal Membername As String, ByVal errormessage As String)
        MessageBox.Show(Membername + " " + errormessage)
    End Sub
 

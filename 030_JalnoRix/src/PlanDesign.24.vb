@@ -24,12 +24,12 @@ Partial Public Class PlanDesign
 
         ' PolarTrackAngle is held in radians, but the dialog edits it in whole degrees, so the
         ' value shown is rounded to the nearest degree.
-        dsf.NumericUpDown1.Value = CDec(Math.Round(Globals.RadiansToDegrees(ActiveDoc.PolarTrackAngle)))
+        dsf.NumericUpDown1.Value = CDec(Math.Round(MiviTro.Geometry.Globals.RadiansToDegrees(ActiveDoc.PolarTrackAngle)))
         If dsf.ShowDialog(Me) = DialogResult.OK Then
             ' Undo recording is switched off so that changing the tracking angle does not become
             ' an undo step. PushEnable and PopEnable must stay paired.
             ActiveDoc.UndoHistory.PushEnable(False)
-            ActiveDoc.PolarTrackAngle = Globals.DegreesToRadians(CDbl(dsf.NumericUpDown1.Value))
+            ActiveDoc.PolarTrackAngle = MiviTro.Geometry.Globals.DegreesToRadians(CDbl(dsf.NumericUpDown1.Value))
             ActiveDoc.UndoHistory.PopEnable()
         End If
 

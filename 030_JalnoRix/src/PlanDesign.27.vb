@@ -20,7 +20,6 @@ Imports System.Linq
 Partial Public Class PlanDesign
     Inherits System.Windows.Forms.UserControl
 
-    Public Const SlowLoadSeconds As Double = 20 'Sec
 
 
     Private Sub ActiveDoc_OnDrawAfter(ByVal sender As Object, ByVal render As vdRender) Handles ActiveDoc.OnDrawAfter
@@ -274,7 +273,7 @@ Partial Public Class PlanDesign
                         ' A group code may hold several codes joined by "^". For example, "A^B"
                         ' offers A and B, with the first preselected.
                         If bs.GroupCode.Contains("^") Then
-                            strArr = bs.GroupCode.Split("^", StringSplitOptions.None)
+                            strArr = bs.GroupCode.Split({"^"}, StringSplitOptions.None)
                         Else
                             strArr = New String() {bs.GroupCode}
                         End If

@@ -1,4 +1,4 @@
-Imports MidaTraCommon
+Imports ElectricalOMCommon
 Imports MiviTro.Actions
 Imports MiviTro.Generics
 Imports MiviTro.Geometry
@@ -333,7 +333,7 @@ Partial Public Class PlanDesign
                         ' Any failure while reading the default print-colour option is swallowed,
                         ' so the conversion still goes on.
                         Try
-                            Dim _value As Object = DefaultSymbolPropertiesPlan.getOption(DefaultSymbolPropertiesPlan.CADPlanDefaultSymbolOptions.Print_Symbol_Colour)
+                            Dim _value As Object = DefaultSymbolPropertiesPlan.getOption(DefaultSymbolPropertiesPlan.CADPlanDefaultSymbolOptions.CheckBoxPrintColor)
                             If _value IsNot Nothing AndAlso CBool(_value) = True Then
                                 Dim new_item As SymbolFigureItem = New SymbolFigureItem(generalSymbol, SymbolsLibrary)
                                 new_item.PrintSymbolColor = True
@@ -398,7 +398,7 @@ Partial Public Class PlanDesign
                 .UndoHistory.StoreUndoGroup(True)
 
                 .PolarTrack = True
-                .PolarTrackAngle = Globals.DegreesToRadians(1)
+                .PolarTrackAngle = MiviTro.Geometry.Globals.DegreesToRadians(1)
                 .PolarTrackLock = False
                 .PolarTrackActionFlag = PolarTrackActionFlags.PolarTrackLock
 

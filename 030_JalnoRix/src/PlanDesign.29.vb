@@ -207,7 +207,7 @@ Public NotInheritable Class UndoBatchRecord
     Public Property State As Object
         Get
             Dim ris As New List(Of PropertyValue)(Items.Count)
-            For Each pv In Items
+            For Each pv As PropertyValue In Items
                 ris.Add(New PropertyValue(pv.ObjectOfProperty, pv.PropertyName, CloneValue(pv.GetCurrentObjectPropertyValue)))
             Next
             Return New UndoBatchState(ris, _done)

@@ -135,10 +135,10 @@ Partial Public Class PlanDesign
         ' The handlers capture ct, so they act on the figure picked at menu-build time, not at
         ' click time.
         Dim refresh As New ToolStripMenuItem(If(gr, "Refresh", "Ανανέωση"), Nothing, Sub()
-                                                                                          _refreshPlanContent(ct)
+                                                                                          RefreshPlanContent(ct)
                                                                                       End Sub)
         Dim refreshAll As New ToolStripMenuItem(If(gr, "Refresh all", "Ανανέωση όλων"), Nothing, Sub()
-                                                                                                     TryRefreshAllPlanContent()
+                                                                                                     RefreshAllPlanContent()
                                                                                                  End Sub)
         Dim resetEdits As New ToolStripMenuItem(If(gr, "Reset edits", "Επαναφορά αλλαγών"), Nothing, Sub()
                                                                                                          ResetPlanContentEdits(ct)

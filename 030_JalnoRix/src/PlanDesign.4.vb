@@ -15,7 +15,6 @@ Partial Public Class PlanDesign
     Inherits UserControl
     Implements IViewportHost
 
-    Private Const PvSlowMs As Double = 50.0R
 
     ''' <summary>
     ''' Undo recording is paused so that switching the render mode is not stored as an undoable
@@ -206,7 +205,7 @@ Partial Public Class PlanDesign
                 _markGet = Nothing
             End Try
         End If
-        Dim now = Environment.TickCount64
+        Dim now = Stopwatch.GetTimestamp() \ (Stopwatch.Frequency \ 1000)
         ' For up to 1000 ms after a mark, the late-bound set is skipped while the property still
         ' holds the value read after that mark. Because _markSeen is empty after an owner change,
         ' the tick is never compared before a first mark.
@@ -413,6 +412,14 @@ Partial Public Class PlanDesign
         If _pvRestTimer Is Nothing Then _pvRestTimer = New Timer() With {.Interval = PvRestMs} : AddHandler _pvRestTimer.Tick, AddressOf RunPendingSearch
         ' Stop followed by Start restarts the full interval.
         _pvRestTimer.Stop() : _pvRestTimer.Start()
+    End Sub
+
+    ''' <summary>
+    ''' The rest timer's tick: the window has been still for PvRestMs, so the pending search runs once.
+    ''' </summary>
+    Private Sub RunPendingSearch(ByVal sender As Object, ByVal e As EventArgs)
+        _pvRestTimer.Stop()
+        _pvSearch()
     End Sub
 
 End Class

@@ -317,7 +317,7 @@ Partial Public Class PlanDesign
     End Sub
 #End Region
 
-    Public Sub AfterXrefInserted(ByVal ins As MiviTro.Professional.vdFigures.vdInsert, ByVal file As String) Implements ElectricalOMCommon.IViewportHost.AfterXrefInserted
+    Public Sub AfterXrefInserted(ByVal ins As MiviTro.Professional.vdFigures.vdInsert, ByVal file As String)
         If ins Is Nothing OrElse ins.Block Is Nothing OrElse ins.Block.ExternalReference Is Nothing Then Return
         If ActiveDoc Is Nothing Then Return
         Dim xRefUnits As vdDocument.InsUnitsEnum = ins.Block.ExternalReference.InsUnits

@@ -78,7 +78,7 @@ Partial Public Class PlanDesign
 
         ' Shared defaults are applied first so the grid and snap settings below override them for
         ' this screen.
-        SetActiveDocDefaults(ActiveDoc, ModuleParentEnum.PlanDesign)
+        SetActiveDocDefaults(ActiveDoc, ModuleParentEnum.Plan)
         Me.ActiveDoc.GridMeasure.LineWeightMinor = CType(0, MiviTro.Professional.Constants.VdConstLineWeight)
         Me.ActiveDoc.GridMeasure.LineWeight = CType(0, MiviTro.Professional.Constants.VdConstLineWeight)
         Me.ActiveDoc.GridMeasure.DisplayText = False

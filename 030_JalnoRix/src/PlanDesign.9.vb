@@ -21,7 +21,7 @@ Partial Public Class PlanDesign
     ''' arrows and external references before the document is first updated.
     ''' </summary>
     Public Sub InitCommands(ByVal OpenFilePath As String)
-        _DrawingCommands.init(DrawingCommands.ModuleParentEnum.PlanDesign, ActiveDoc, VdFramedControl1.CommandLine,
+        _DrawingCommands.init(DrawingCommands.ModuleParentEnum.Plan, ActiveDoc, VdFramedControl1.CommandLine,
                             PropertyGrid, BaseControl, _main, Me)
 
         LayersTree1.ActiveDoc = ActiveDoc
@@ -221,7 +221,7 @@ Partial Public Class PlanDesign
     ''' back.
     ''' </summary>
     Public Sub SaveToolStrip()
-        Dim reg As Microsoft.Win32.RegistryKey = Functions.ValitadeRegistry()
+        Dim reg As Microsoft.Win32.RegistryKey = ElectricalOMCommon.Functions.ValitadeRegistry()
         For Each tp As System.Windows.Forms.ToolStrip In ToolStripContainer1.TopToolStripPanel.Controls
             reg.SetValue(tp.Name, "top")
             reg.SetValue(tp.Name & "_loc_x", tp.Location.X)

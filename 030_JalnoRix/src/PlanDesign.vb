@@ -25,6 +25,8 @@ Partial Public Class PlanDesign
     ''' <summary>
     ''' This is in seconds and has the same Double type as _LastLoadSeconds, so the two compare
     ''' without conversion.
+    ''' Besides its name, this value scales how many points AlignBlockToCurve samples. A circle of
+    ''' radius 3 units (UnitFactor 1) gets 3 / 1 * 20 = 60 points.
     ''' </summary>
     Public Const SlowLoadSeconds As Double = 20.0
 

@@ -74,13 +74,13 @@ Public Class ScaleXRef
     End Sub
 
     Private Sub ScaleXRef_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        Functions.DisableAutoSave = False
+        ElectricalOMCommon.Functions.DisableAutoSave = False
     End Sub
 
     Private Sub ScaleXRef_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Autosave stays off while the dialog is open; FormClosed turns it back on however the
         ' form closes.
-        Functions.DisableAutoSave = True
+        ElectricalOMCommon.Functions.DisableAutoSave = True
 
         Dim isMm As Boolean = CustomVDFObjects.Plan.PlanUnits.IsMm(Plan.ActiveDoc)
 

@@ -213,7 +213,7 @@ Public Class SpaceFigure
             ' the setter below does nothing.
             If GridMode Then Return HatchFillEnum.None
             If _fig.XProperties("HatchFill") Is Nothing Then
-                _fig.UndoHistory.PushEnable(False)
+                _fig.Document.UndoHistory.PushEnable(False)
                 If CType(Figure, vdPolyline).HatchProperties IsNot Nothing Then
                     ' Library fill modes numbered above Vertical (7) have no entry here, so they
                     ' are saved as Solid (1).
@@ -227,7 +227,7 @@ Public Class SpaceFigure
                 Else
                     _fig.XProperties("HatchFill") = 0
                 End If
-                _fig.UndoHistory.PopEnable()
+                _fig.Document.UndoHistory.PopEnable()
             End If
             Return _fig.XProperties("HatchFill")
         End Get

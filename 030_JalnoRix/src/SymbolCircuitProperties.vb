@@ -9,7 +9,7 @@ Imports System.Drawing.Image
 Public Class SymbolCircuitProperties
     Private _PlanDesign As PlanDesign
     Private _main
-    Friend DBs As New List(Of ElectricalOMCommon.CircuitDatabase)
+    Friend DBs As New List(Of ElectricalOMCommon.db)
     Friend Elements As New List(Of element)
     Dim isLoad As Boolean
     Friend CircuitNameToNode As New Dictionary(Of String, ElectricalOMCommon.Tree.TreeNode)
@@ -81,7 +81,7 @@ Public Class SymbolCircuitProperties
                 ' symbol's group name to either a board or a circuit. When names repeat, the first
                 ' entry wins.
                 For Each node As ElectricalOMCommon.Tree.TreeNode In item.Nodes
-                    If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.circle Then
+                    If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Then
                         If Not CircuitNameToNode.ContainsKey(node.Name) Then
                             addedElements.Add(node)
                             CircuitNameToNode.Add(node.Name, node)
@@ -130,7 +130,7 @@ Public Class SymbolCircuitProperties
         ' empty.
         If ComboBoxDBs.SelectedIndex <= 0 Then Exit Sub
         For Each node As element In DBs(ComboBoxDBs.SelectedIndex - 1).Nodes
-            If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.circle Then
+            If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Then
                 Elements.Add(node)
                 ' The nodes of the selected board overwrite any entry of the same name, so group
                 ' lookups resolve to this board's circuits.
@@ -203,7 +203,7 @@ Public Class SymbolCircuitProperties
             End If
 
             Dim node = CircuitNameToNode(groupName)
-            If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.circle Then
+            If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Then
                 If Not DBs.Contains(node.Parent) Then
                     Exit Sub
                 End If
@@ -239,7 +239,7 @@ Public Class SymbolCircuitProperties
                 ' PlanPrefix when the parent is a board.
                 If TypeOf par Is ElectricalOMCommon.supply Then
                     cont.Group.XProperties("Feeder") = CType(par, ElectricalOMCommon.supply).Text
-                ElseIf TypeOf par Is ElectricalOMCommon.CircuitDatabase Then
+                ElseIf TypeOf par Is ElectricalOMCommon.db Then
                     cont.Group.XProperties("Feeder") = CType(par, ElectricalOMCommon.element).PlanPrefix
                 End If
                 _PlanDesign.ActiveDoc.UndoHistory.PopEnable()
@@ -276,7 +276,7 @@ Public Class SymbolCircuitProperties
         Dim targetCombo As ComboBox = Nothing
         If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.db Then
             targetCombo = ComboBoxDBs
-        ElseIf node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.circle Then
+        ElseIf node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Then
             targetCombo = ComboBoxFC
         End If
         If targetCombo Is Nothing Then Exit Sub

@@ -179,6 +179,25 @@ Public Class SymbolsSummary
     ''' CheckOnClick has already toggled Checked; clicking the active button only unchecks it and
     ''' leaves the grid as it is.
     ''' </summary>
+    ''' <summary>
+    ''' Fills the symbol columns of a layer row and of the rows under it. A row shows its layer's own
+    ''' counts plus those of the layers under it, and each count is also added to every row above it up
+    ''' to "Grand Totals", so a "Totals" row holds its whole page.
+    ''' </summary>
+    Public Sub setLayer(ByVal node As TreeGridNode, ByVal symbols As Dictionary(Of TreeGridNode, Dictionary(Of String, Integer)), ByVal cols As Dictionary(Of String, DataGridViewColumn))
+        For Each sym As KeyValuePair(Of String, Integer) In symbols.Item(node)
+            Dim index As Integer = cols(sym.Key).Index
+            Dim row As TreeGridNode = node
+            Do While row IsNot Nothing
+                row.Cells(index).Value = If(row.Cells(index).Value Is Nothing, 0, CInt(row.Cells(index).Value)) + sym.Value
+                row = row.Parent
+            Loop
+        Next
+        For Each child As TreeGridNode In node.Nodes
+            setLayer(child, symbols, cols)
+        Next
+    End Sub
+
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         If ToolStripButton2.Checked = True Then
             ToolStripButton1.Checked = False

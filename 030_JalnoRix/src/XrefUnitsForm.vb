@@ -8,6 +8,7 @@ Friend Class XrefUnitsForm
         ConvertProject
         ScaleXref
         DefaultProperties
+        Cancel
     End Enum
 
     ''' <summary>

@@ -84,7 +84,7 @@ Public Class WiringProperties
 
     Private Sub CheckBoxCurved_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxCurved.CheckedChanged
         Try
-            Dim key As Microsoft.Win32.RegistryKey = Functions.ValitadeRegistry()
+            Dim key As Microsoft.Win32.RegistryKey = ElectricalOMCommon.Functions.ValitadeRegistry()
             ' The value is stored as the string "True" or "False", which CBool reads back.
             ' Registry errors are swallowed, so the setting just goes unsaved.
             key.SetValue("plan_wire_curve", CheckBoxCurved.Checked.ToString)
@@ -98,7 +98,7 @@ Public Class WiringProperties
     ''' </summary>
     Public Shared Function getPlan_wire_curveFromRegistry() As Boolean
         Try
-            Dim key As Microsoft.Win32.RegistryKey = Functions.ValitadeRegistry()
+            Dim key As Microsoft.Win32.RegistryKey = ElectricalOMCommon.Functions.ValitadeRegistry()
             If key.GetValue("plan_wire_curve") IsNot Nothing Then
                 Return CBool(key.GetValue("plan_wire_curve"))
             Else
