@@ -958,6 +958,25 @@ namespace vdxFcnv
         }
 
         /// <summary>
+        /// Loads a stream of the given file type (".dxf", ".dwg", ".dgn"); the converter tells the type from the data.
+        /// </summary>
+        public static bool LoadFromStream(vdDocument document, Stream stream, string fileTypeExtension)
+        {
+            return LoadFromStream(document, stream);
+        }
+
+        /// <summary>
+        /// Saves a vdDocument object to a stream of the given file type: ".dxf" or ".dwg", the two the converter writes.
+        /// </summary>
+        public static MemoryStream SaveToMemoryStream(vdDocument document, string fileTypeExtension)
+        {
+            if (MiviTro.Serialize.Activator.IsExtensionOf(fileTypeExtension, ".dxf") || MiviTro.Serialize.Activator.IsExtensionOf(fileTypeExtension, ".dwg"))
+                return SaveToMemoryStream(document, MiviTro.Serialize.Activator.IsExtensionOf(fileTypeExtension, ".dxf"));
+            document.RaiseGenericError("vdDocument.Save", "Unsupported File Format");
+            return null;
+        }
+
+        /// <summary>
         /// Saves a vdDocument object to steam.
         /// </summary>
         /// <param name="document"></param>
@@ -1093,6 +1112,17 @@ namespace vdxFcnv
                 document.ZoomExtents();
                 document.FreezeActionsStack.Pop(); document.UndoHistory.PopEnable();
                 return ret;
+            }
+        }
+        /// <summary>
+        /// Saves a vdDocument object to obj file format.
+        /// </summary>
+        public static bool SaveOBJ(vdDocument document, string filename)
+        {
+            lock (document.SyncRoot)
+            {
+                MiviTro.Professional.Serialize.vdOBJ_Format objFormat = new MiviTro.Professional.Serialize.vdOBJ_Format();
+                return objFormat.Save(filename, document);
             }
         }
         /// <summary>
@@ -1326,7 +1356,7 @@ namespace vdxFcnv
                     foreach (double h in hh.Keys) bs[p++] = h;
                     // An embedded ctb resource is passed to the native exporter together with the
                     // lineweight list.
-                    byte[] ctb = vdxFcnv.Properties.Resources.acad_ctb;
+                    byte[] ctb = vdxFcnv.Resources.ResourcesEx.acad_ctb;
                     retCode = savefunction(vdpst, DirectoryName, ctb, ctb.Length, bs, bs.Length);
                 }
                 catch (Exception e) { document.RaiseGenericError("ExportPrintStyle", e.Message); }

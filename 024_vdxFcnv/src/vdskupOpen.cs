@@ -34,47 +34,47 @@ namespace vdxFcnv
 			}			
 			// The file name goes to the native API as UTF-8 bytes, so non-ASCII paths reach it
 			// unchanged.
-			if (SKUPAPI.SUModelCreateFromFile(ref model, System.Text.Encoding.UTF8.GetBytes(filename)) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUModelCreateFromFile(ref model, System.Text.Encoding.UTF8.GetBytes(filename)) != SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				result = 6;
 			}
 			else
 			{
 				SKUPAPI.SUModelUnits units = SKUPAPI.SUModelUnits.SUModelUnits_Meters;
-				if (SKUPAPI.SUModelGetUnits(model, ref units) == SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SUModelGetUnits(model, ref units) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				{
 					switch (units)
 					{
 						case SKUPAPI.SUModelUnits.SUModelUnits_Inches:
-							doc.lunits.UType = LUnits.LUnitType.ArchitecturalUnits;
-							doc.InsUnits = vdDocument.InsUnitsEnum.insInches;
+							doc.lunits.UType = LUnits.LUnitType.lu_Architectural;
+							doc.InsUnits = vdDocument.InsUnitsEnum.Inches;
 							// SUPoint3D.scale converts SketchUp inch coordinates into the document
 							// unit, so it must be set before any geometry, view or texture is
 							// read.
 							SKUPAPI.SUPoint3D.scale = 1.0;
 							break;
 						case SKUPAPI.SUModelUnits.SUModelUnits_Feet:
-							doc.lunits.UType = LUnits.LUnitType.ArchitecturalUnits;
-							doc.InsUnits = vdDocument.InsUnitsEnum.insFeet;
+							doc.lunits.UType = LUnits.LUnitType.lu_Architectural;
+							doc.InsUnits = vdDocument.InsUnitsEnum.Feet;
 							// Ratio of the inch scale entry to the target unit's entry. With the
 							// usual table where feet equal 12 inches, an inch coordinate of 24
 							// becomes 2.
-							SKUPAPI.SUPoint3D.scale = SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.insInches.GetHashCode()] / SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.insFeet.GetHashCode()];
+							SKUPAPI.SUPoint3D.scale = SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.Inches.GetHashCode()] / SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.Feet.GetHashCode()];
 							break;
 						case SKUPAPI.SUModelUnits.SUModelUnits_Millimeters:
-							doc.lunits.UType = LUnits.LUnitType.DecimalUnits;
-							doc.InsUnits = vdDocument.InsUnitsEnum.insMillimeters;
-							SKUPAPI.SUPoint3D.scale = SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.insInches.GetHashCode()] / SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.insMillimeters.GetHashCode()];
+							doc.lunits.UType = LUnits.LUnitType.lu_Decimal;
+							doc.InsUnits = vdDocument.InsUnitsEnum.Millimeters;
+							SKUPAPI.SUPoint3D.scale = SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.Inches.GetHashCode()] / SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.Millimeters.GetHashCode()];
 							break;
 						case SKUPAPI.SUModelUnits.SUModelUnits_Centimeters:
-							doc.lunits.UType = LUnits.LUnitType.DecimalUnits;
-							doc.InsUnits = vdDocument.InsUnitsEnum.insCentimeters;
-							SKUPAPI.SUPoint3D.scale = SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.insInches.GetHashCode()] / SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.insCentimeters.GetHashCode()];
+							doc.lunits.UType = LUnits.LUnitType.lu_Decimal;
+							doc.InsUnits = vdDocument.InsUnitsEnum.Centimeters;
+							SKUPAPI.SUPoint3D.scale = SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.Inches.GetHashCode()] / SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.Centimeters.GetHashCode()];
 							break;
 						case SKUPAPI.SUModelUnits.SUModelUnits_Meters:
-							doc.lunits.UType = LUnits.LUnitType.DecimalUnits;
-							doc.InsUnits = vdDocument.InsUnitsEnum.insMeters;
-							SKUPAPI.SUPoint3D.scale = SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.insInches.GetHashCode()] / SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.insMeters.GetHashCode()];
+							doc.lunits.UType = LUnits.LUnitType.lu_Decimal;
+							doc.InsUnits = vdDocument.InsUnitsEnum.Meters;
+							SKUPAPI.SUPoint3D.scale = SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.Inches.GetHashCode()] / SKUPAPI.InsUnitScale[vdDocument.InsUnitsEnum.Meters.GetHashCode()];
 							break;
 						// Unknown unit values leave scale at whatever it already holds. Open
 						// resets it to 1.0 on exit, so a fresh call starts at 1.0.
@@ -83,7 +83,7 @@ namespace vdxFcnv
 					}
 				}
 				IntPtr entities = IntPtr.Zero;
-				if (SKUPAPI.SUModelGetEntities(model, ref entities) != SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SUModelGetEntities(model, ref entities) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				{
 					result = 7;
 				}
@@ -127,7 +127,7 @@ namespace vdxFcnv
 							int major = 0;
 							int minor = 0;
 							int build = 0;
-							if (SKUPAPI.SUModelGetVersion(model, out major, out minor, out build) == SKUPAPI.SUResult.SU_ERROR_NONE)
+							if (SKUPAPI.API_Load.SUModelGetVersion(model, ref major, ref minor, ref build) == SKUPAPI.SUResult.SU_ERROR_NONE)
 							{
 								doc.Version = String.Format("SKP.{0}.{1}.{2}", major.ToString(), minor.ToString(), build.ToString());
 							}
@@ -140,7 +140,7 @@ namespace vdxFcnv
 			// static and would otherwise leak into the next import.
 			doc.MeterProgress.stop();
 			if(model != IntPtr.Zero)
-				SKUPAPI.SUModelRelease(ref model);
+				SKUPAPI.API_Load.SUModelRelease(ref model);
 			UnInitialize(doc);
 			SKUPAPI.SUPoint3D.scale = 1.0;
 			return result;
@@ -188,13 +188,13 @@ namespace vdxFcnv
 		private bool Initialize(vdDocument doc)
 		{
 			materialDict.Clear();
-			if (SKUPAPI.DllLoad.GetSkpModule() == IntPtr.Zero) return false;
-			SKUPAPI.SUInitialize();
+			if (!SKUPAPI.API_Load.IsValid()) return false;
+			SKUPAPI.API_Load.SUInitialize();
 			return true;
 		}
 		private void UnInitialize(vdDocument doc)
 		{
-			SKUPAPI.SUTerminate();
+			SKUPAPI.API_Load.SUTerminate();
 			materialDict.Clear();
 		}
 		/// <summary>
@@ -206,37 +206,37 @@ namespace vdxFcnv
 		{
 			int count = 0;
 			IntPtr txt = IntPtr.Zero;
-			if (SKUPAPI.SUEntitiesGetNumInstances(entities, out txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumInstances(entities, ref txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				count += txt.ToInt32();
 			}
-			if (SKUPAPI.SUEntitiesGetNumFaces(entities, out txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumFaces(entities, ref txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				count += txt.ToInt32();
 			}
-			if (SKUPAPI.SUEntitiesGetNumCurves(entities, out txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumCurves(entities, ref txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				count += txt.ToInt32();
 			}
-			if (SKUPAPI.SUEntitiesGetNumEdges(entities, true, out txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumEdges(entities, true, ref txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				count += txt.ToInt32();
 			}
-			if (SKUPAPI.SUEntitiesGetNumImages(entities, out txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumImages(entities, ref txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				count += txt.ToInt32();
 			}
-			if (SKUPAPI.SUEntitiesGetNumGroups(entities, out txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumGroups(entities, ref txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				count += txt.ToInt32();
 				IntPtr[] groups = new IntPtr[txt.ToInt32()];
-				if (SKUPAPI.SUEntitiesGetGroups(entities, txt, groups, out txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SUEntitiesGetGroups(entities, txt, groups, ref txt) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				{
 					for (int i = 0; i < txt.ToInt32(); i++)
 					{
 						IntPtr group = groups[i];
 						IntPtr groupentities = IntPtr.Zero;
-						if (SKUPAPI.SUGroupGetEntities(group, out groupentities) == SKUPAPI.SUResult.SU_ERROR_NONE)
+						if (SKUPAPI.API_Load.SUGroupGetEntities(group, ref groupentities) == SKUPAPI.SUResult.SU_ERROR_NONE)
 						{
 							count += CalcEntitiesCount(groupentities);
 						}
@@ -250,24 +250,24 @@ namespace vdxFcnv
 			int count = 0;
 			IntPtr num = IntPtr.Zero;
 			IntPtr entities = IntPtr.Zero;
-			if (SKUPAPI.SUModelGetNumLayers(model, out num) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUModelGetNumLayers(model, ref num) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				count += num.ToInt32();
 			}
-			if (SKUPAPI.SUModelGetNumMaterials(model, out num) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUModelGetNumMaterials(model, ref num) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				count += num.ToInt32();
 			}
 			// The > 0 guard avoids a zero-length array being passed to the native getter.
-			if (SKUPAPI.SUModelGetNumComponentDefinitions(model, out num) == SKUPAPI.SUResult.SU_ERROR_NONE && num.ToInt32() > 0)
+			if (SKUPAPI.API_Load.SUModelGetNumComponentDefinitions(model, ref num) == SKUPAPI.SUResult.SU_ERROR_NONE && num.ToInt32() > 0)
 			{
 				count += num.ToInt32();
 				IntPtr[] comp_defs = new IntPtr[num.ToInt32()];
-				if (SKUPAPI.SUModelGetComponentDefinitions(model, num, comp_defs, out num) == SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SUModelGetComponentDefinitions(model, num, comp_defs, ref num) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				{
 					foreach (IntPtr comp_def in comp_defs)
 					{
-						if (SKUPAPI.SUComponentDefinitionGetEntities(comp_def, out entities) == SKUPAPI.SUResult.SU_ERROR_NONE)
+						if (SKUPAPI.API_Load.SUComponentDefinitionGetEntities(comp_def, ref entities) == SKUPAPI.SUResult.SU_ERROR_NONE)
 						{
 							count += CalcEntitiesCount(entities);
 						}
@@ -276,7 +276,7 @@ namespace vdxFcnv
 				}
 			}
 
-			if (SKUPAPI.SUModelGetEntities(model, ref entities) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUModelGetEntities(model, ref entities) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				count += CalcEntitiesCount(entities);
 			}
@@ -290,7 +290,7 @@ namespace vdxFcnv
 		{
 			vdView view = new vdView();
 			IntPtr camera = IntPtr.Zero;
-			if (SKUPAPI.SUModelGetCamera(model, out camera) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUModelGetCamera(model, ref camera) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				view = SUCameraToView(camera);
 			}
@@ -307,10 +307,10 @@ namespace vdxFcnv
 			SKUPAPI.SUPoint3D eye = new SKUPAPI.SUPoint3D();
 			SKUPAPI.SUPoint3D target = new SKUPAPI.SUPoint3D();
 			SKUPAPI.SUVector up = new SKUPAPI.SUVector();
-			if (SKUPAPI.SUCameraGetOrientation(camera, ref eye, ref target, ref up) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUCameraGetOrientation(camera, ref eye, ref target, ref up) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				bool bIsPerspective = false;
-				if (SKUPAPI.SUCameraGetPerspective(camera, out bIsPerspective) == SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SUCameraGetPerspective(camera, ref bIsPerspective) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				{
 					gPoint eye_pt = new gPoint(eye.x, eye.y, eye.z);
 					gPoint target_pt = new gPoint(target.x, target.y, target.z);
@@ -329,7 +329,7 @@ namespace vdxFcnv
 					if (bIsPerspective)
 					{
 						double dbl_fov = 0.0;
-						if (SKUPAPI.SUCameraGetPerspectiveFrustumFOV(camera, out dbl_fov) != SKUPAPI.SUResult.SU_ERROR_NONE)
+						if (SKUPAPI.API_Load.SUCameraGetPerspectiveFrustumFOV(camera, ref dbl_fov) != SKUPAPI.SUResult.SU_ERROR_NONE)
 							return null;
 						view.ViewLensAngle = dbl_fov;
 						view.ViewPerspectiveMod = vdRender.VdConstPerspectiveMod.PerspectON;
@@ -337,7 +337,7 @@ namespace vdxFcnv
 					else
 					{
 						double height = 0.0;
-						if (SKUPAPI.SUCameraGetOrthographicFrustumHeight(camera, out height) != SKUPAPI.SUResult.SU_ERROR_NONE)
+						if (SKUPAPI.API_Load.SUCameraGetOrthographicFrustumHeight(camera, ref height) != SKUPAPI.SUResult.SU_ERROR_NONE)
 							return null;
 						// The frustum height is in inches, so it is scaled into document units
 						// like coordinates are.
@@ -375,17 +375,17 @@ namespace vdxFcnv
 		private bool LoadScenes(vdDocument doc, IntPtr model)
 		{
 			IntPtr num = IntPtr.Zero;
-			if (SKUPAPI.SUModelGetNumScenes(model, out num) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+			if (SKUPAPI.API_Load.SUModelGetNumScenes(model, ref num) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 			IntPtr[] Scenes = new IntPtr[num.ToInt32()];
-			SKUPAPI.SUModelGetScenes(model, num, Scenes, out num);
+			SKUPAPI.API_Load.SUModelGetScenes(model, num, Scenes, ref num);
 			int i = 1;
 			foreach (IntPtr item in Scenes)
 			{
 				IntPtr camera = IntPtr.Zero;
-				SKUPAPI.SUSceneGetCamera(item, out camera);
+				SKUPAPI.API_Load.SUSceneGetCamera(item, ref camera);
 				IntPtr file_path_ptr = IntPtr.Zero;
-				SKUPAPI.SUSceneGetName(item, out file_path_ptr);
-				string scene_name = SKUPAPI.GetSUString(file_path_ptr);
+				SKUPAPI.API_Load.SUSceneGetName(item, ref file_path_ptr);
+				string scene_name = SKUPAPI.API_Load.GetSUString(file_path_ptr);
 				if (scene_name == "")
 					scene_name = "Scene " + i.ToString();
 				vdView view = SUCameraToView(camera);
@@ -418,22 +418,22 @@ namespace vdxFcnv
 			LoadComponentInstances(doc, entities);
 			LoadGroups(doc, entities);
 			IntPtr num_faces = IntPtr.Zero;
-			if (SKUPAPI.SUEntitiesGetNumFaces(entities, out num_faces) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumFaces(entities, ref num_faces) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				if (num_faces.ToInt32() > 0)
 					LoadFaces(doc, entities, num_faces);
 
 			IntPtr num_images = IntPtr.Zero;
-			if (SKUPAPI.SUEntitiesGetNumImages(entities, out num_images) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumImages(entities, ref num_images) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				if (num_images.ToInt32() > 0)
 					LoadImages(doc, entities, num_images);
 
 			IntPtr num_curves = IntPtr.Zero;
-			if (SKUPAPI.SUEntitiesGetNumCurves(entities, out num_curves) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumCurves(entities, ref num_curves) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				if (num_curves.ToInt32() > 0)
 					LoadCurves(doc, entities, num_curves);
 
 			IntPtr num_edges = IntPtr.Zero;
-			if (SKUPAPI.SUEntitiesGetNumEdges(entities, true, out num_edges) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumEdges(entities, true, ref num_edges) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				if (num_edges.ToInt32() > 0)
 					LoadEdges(doc, entities, num_edges);
 			
@@ -446,11 +446,11 @@ namespace vdxFcnv
 		private bool LoadLayers(vdDocument doc, IntPtr model)
 		{
 			IntPtr num_layers = IntPtr.Zero;
-			if (SKUPAPI.SUModelGetNumLayers(model, out num_layers) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+			if (SKUPAPI.API_Load.SUModelGetNumLayers(model, ref num_layers) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 			if (num_layers.ToInt32() > 0)
 			{
 				IntPtr[] layers = new IntPtr[num_layers.ToInt32()];
-				if (SKUPAPI.SUModelGetLayers(model, num_layers, layers, out num_layers) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+				if (SKUPAPI.API_Load.SUModelGetLayers(model, num_layers, layers, ref num_layers) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 				foreach (IntPtr layer in layers)
 				{
 					string layerName = GetLayerName(layer);
@@ -476,13 +476,13 @@ namespace vdxFcnv
 		{
 			string layerName = "";
 			IntPtr layerNameSU = IntPtr.Zero;
-			if (SKUPAPI.SUStringCreate(out layerNameSU) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUStringCreate(ref layerNameSU) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
-				if (SKUPAPI.SULayerGetName(layer, out layerNameSU) == SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SULayerGetName(layer, ref layerNameSU) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				{
-					layerName = SKUPAPI.GetSUString(layerNameSU);
+					layerName = SKUPAPI.API_Load.GetSUString(layerNameSU);
 				}
-				SKUPAPI.SUStringRelease(out layerNameSU);
+				SKUPAPI.API_Load.SUStringRelease(ref layerNameSU);
 			}
 			// The rename matches the document's standard layer name, so entity lookups by name
 			// land on "0".
@@ -494,10 +494,10 @@ namespace vdxFcnv
 		{
 			vdColor layerColor = new vdColor();
 			IntPtr material = IntPtr.Zero;
-			if (SKUPAPI.SULayerGetMaterial(layer, out material) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SULayerGetMaterial(layer, ref material) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				SKUPAPI.SUColor color = new SKUPAPI.SUColor();
-				if (SKUPAPI.SUMaterialGetColor(material, out color) == SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SUMaterialGetColor(material, ref color) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				{
 					// The layer alpha is copied directly as a byte, unlike material opacity, which
 					// is scaled from a 0..1 value.
@@ -510,7 +510,7 @@ namespace vdxFcnv
 		private String GetDrawingEntityLayer(IntPtr drawing_entity)
 		{
 			IntPtr layer = IntPtr.Zero;
-			if (SKUPAPI.SUDrawingElementGetLayer(drawing_entity, out layer) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUDrawingElementGetLayer(drawing_entity, ref layer) != SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				return null;
 			}
@@ -520,16 +520,16 @@ namespace vdxFcnv
 		{
 			bool bIsVisible = true;
 			// When the call fails, the layer is treated as visible.
-			SKUPAPI.SULayerGetVisibility(layer, out bIsVisible);
+			SKUPAPI.API_Load.SULayerGetVisibility(layer, ref bIsVisible);
 			return bIsVisible;
 		}
 		private bool LoadMaterials(vdDocument doc, IntPtr model)
 		{
 			IntPtr num_materials = IntPtr.Zero;
-			if (SKUPAPI.SUModelGetNumMaterials(model, out num_materials) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+			if (SKUPAPI.API_Load.SUModelGetNumMaterials(model, ref num_materials) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 
 			IntPtr[] materials = new IntPtr[num_materials.ToInt32()];
-			if (SKUPAPI.SUModelGetMaterials(model, num_materials, materials, out num_materials) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+			if (SKUPAPI.API_Load.SUModelGetMaterials(model, num_materials, materials, ref num_materials) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 			for (int i = 0; i < materials.Length; i++)
 			{
 				MaterialToVdColor(doc, materials[i]);
@@ -551,12 +551,12 @@ namespace vdxFcnv
 			double t_scale = 0.0;
 			// Here the scales are bound in t, s order, while GetDrawingElementTextureScales binds
 			// them in s, t order. They are unused in this method.
-			result = SKUPAPI.SUTextureGetDimensions(texture, out image_width, out image_height, out t_scale, out s_scale);
+			result = SKUPAPI.API_Load.SUTextureGetDimensions(texture, ref image_width, ref image_height, ref t_scale, ref s_scale);
 			if (result != SKUPAPI.SUResult.SU_ERROR_NONE) return null;
 
 			IntPtr image_data = IntPtr.Zero;
 			IntPtr bits_per_pixel = IntPtr.Zero;
-			result = SKUPAPI.SUTextureGetImageDataSize(texture, out image_data, out bits_per_pixel);
+			result = SKUPAPI.API_Load.SUTextureGetImageDataSize(texture, ref image_data, ref bits_per_pixel);
 			if (result != SKUPAPI.SUResult.SU_ERROR_NONE) return null;
 
 			if (bits_per_pixel.ToInt32() != 24 && bits_per_pixel.ToInt32() != 32)
@@ -572,7 +572,7 @@ namespace vdxFcnv
 			MemoryStream ms = null;
 			try
 			{
-				result = SKUPAPI.SUTextureGetImageData(texture, new IntPtr(size), data.Scan0);
+				result = SKUPAPI.API_Load.SUTextureGetImageData(texture, new IntPtr(size), data.Scan0);
 			}
 			catch
 			{
@@ -603,16 +603,16 @@ namespace vdxFcnv
 		private Vector GetDrawingElementTextureScales(IntPtr drawingElement)
 		{
 			IntPtr material = IntPtr.Zero;
-			if (SKUPAPI.SUDrawingElementGetMaterial(drawingElement, out material) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUDrawingElementGetMaterial(drawingElement, ref material) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				return null;
 			IntPtr image_width = IntPtr.Zero;
 			IntPtr image_height = IntPtr.Zero;
 			IntPtr texture = IntPtr.Zero;
-			if (SKUPAPI.SUMaterialGetTexture(material, out texture) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUMaterialGetTexture(material, ref texture) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				return null;
 			double s_scale = 1.0;
 			double t_scale = 1.0;
-			if (SKUPAPI.SUTextureGetDimensions(texture, out image_width, out image_height, out s_scale, out t_scale) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUTextureGetDimensions(texture, ref image_width, ref image_height, ref s_scale, ref t_scale) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				return null;
 			return new Vector(s_scale, t_scale, 1.0);
 		}
@@ -628,29 +628,29 @@ namespace vdxFcnv
 			vdColor mColor = new vdColor(System.Drawing.Color.FromArgb(255, 0xe2, 0xe2, 0xe2));
 			materialDict.Add(material, mColor);
 			IntPtr name = IntPtr.Zero;
-			if (SKUPAPI.SUStringCreate(out name) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUStringCreate(ref name) != SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				return mColor;
 			}
-			if (SKUPAPI.SUMaterialGetName(material, out name) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUMaterialGetName(material, ref name) != SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
-				SKUPAPI.SUStringRelease(out name);
+				SKUPAPI.API_Load.SUStringRelease(ref name);
 				return mColor;
 			}
-			string material_name = SKUPAPI.GetSUString(name);
-			SKUPAPI.SUStringRelease(out name);
+			string material_name = SKUPAPI.API_Load.GetSUString(name);
+			SKUPAPI.API_Load.SUStringRelease(ref name);
 			SKUPAPI.SUMaterialType type = SKUPAPI.SUMaterialType.SUMaterialType_Colored;
-			if (SKUPAPI.SUMaterialGetType(material, out type) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUMaterialGetType(material, ref type) != SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				return mColor;
 			}
 
 			SKUPAPI.SUColor color = new SKUPAPI.SUColor();
-			if (SKUPAPI.SUMaterialGetColor(material, out color) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUMaterialGetColor(material, ref color) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				mColor.SystemColor = System.Drawing.Color.FromArgb(color.red, color.green, color.blue);
 				double alpha = 0.0;
-				SKUPAPI.SUMaterialGetOpacity(material, out alpha);
+				SKUPAPI.API_Load.SUMaterialGetOpacity(material, ref alpha);
 				// Opacity runs from 0 to 1, and the scaled value becomes an alpha byte. For
 				// example, 0.5 gives 127.5, which Convert.ToByte rounds to 128. When the opacity
 				// read fails, alpha stays 0 and the material becomes fully transparent.
@@ -664,7 +664,7 @@ namespace vdxFcnv
 				if (img == null)
 				{
 					IntPtr texture = IntPtr.Zero;
-					if (SKUPAPI.SUMaterialGetTexture(material, out texture) != SKUPAPI.SUResult.SU_ERROR_NONE)
+					if (SKUPAPI.API_Load.SUMaterialGetTexture(material, ref texture) != SKUPAPI.SUResult.SU_ERROR_NONE)
 					{
 						return mColor;
 					}
@@ -698,29 +698,29 @@ namespace vdxFcnv
 		private bool LoadGroups(vdDocument doc, IntPtr entities)
 		{
 			IntPtr num_groups = IntPtr.Zero;
-			if (SKUPAPI.SUEntitiesGetNumGroups(entities, out num_groups) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetNumGroups(entities, ref num_groups) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				return false;
 			if (num_groups.ToInt32() > 0)
 			{
 				IntPtr[] Groups = new IntPtr[num_groups.ToInt32()];
-				if (SKUPAPI.SUEntitiesGetGroups(entities, num_groups, Groups, out num_groups) != SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SUEntitiesGetGroups(entities, num_groups, Groups, ref num_groups) != SKUPAPI.SUResult.SU_ERROR_NONE)
 					return false;
 				for (int i = 0; i < num_groups.ToInt32(); i++)
 				{
 					doc.MeterProgress.Progress();
 					IntPtr group = Groups[i];
 					IntPtr groupentities = IntPtr.Zero;
-					if (SKUPAPI.SUGroupGetEntities(group, out groupentities) == SKUPAPI.SUResult.SU_ERROR_NONE)
+					if (SKUPAPI.API_Load.SUGroupGetEntities(group, ref groupentities) == SKUPAPI.SUResult.SU_ERROR_NONE)
 					{
-						IntPtr drawing_entity = SKUPAPI.SUGroupToDrawingElement(group);
+						IntPtr drawing_entity = SKUPAPI.API_Load.SUGroupToDrawingElement(group);
 						vdColor oldGroupActiveColor = null;
 						if (GroupActiveColor != null)
 							oldGroupActiveColor = GroupActiveColor.Clone() as vdColor;
 						GroupActiveColor = GetDrawingElementColor(doc, drawing_entity);
 						bool bIsHidden = false;
-						SKUPAPI.SUDrawingElementGetHidden(group, out bIsHidden);
+						SKUPAPI.API_Load.SUDrawingElementGetHidden(group, ref bIsHidden);
 						double[] transform_data = new double[16];
-						if (SKUPAPI.SUGroupGetTransform(group, transform_data) == SKUPAPI.SUResult.SU_ERROR_NONE)
+						if (SKUPAPI.API_Load.SUGroupGetTransform(group, transform_data) == SKUPAPI.SUResult.SU_ERROR_NONE)
 						{
 							Matrix tr = new Matrix();
 							// The native transform is a 16-value column-major array, converted to
@@ -770,11 +770,11 @@ namespace vdxFcnv
 		private bool LoadComponentDefinitions(vdDocument doc, IntPtr model)
 		{
 			IntPtr num_comp = IntPtr.Zero;
-			if (SKUPAPI.SUModelGetNumComponentDefinitions(model, out num_comp) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+			if (SKUPAPI.API_Load.SUModelGetNumComponentDefinitions(model, ref num_comp) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 			if (num_comp.ToInt32() > 0)
 			{
 				IntPtr[] comp_defs = new IntPtr[num_comp.ToInt32()];
-				if (SKUPAPI.SUModelGetComponentDefinitions(model, num_comp, comp_defs, out num_comp) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+				if (SKUPAPI.API_Load.SUModelGetComponentDefinitions(model, num_comp, comp_defs, ref num_comp) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 				foreach (IntPtr comp_def in comp_defs)
 				{	
 					LoadComponentDefinition(doc, comp_def);			
@@ -792,7 +792,7 @@ namespace vdxFcnv
 			if (comp_def_name == "")
 				return false;
 			IntPtr comp_entities = IntPtr.Zero;
-			if (SKUPAPI.SUComponentDefinitionGetEntities(comp_def, out comp_entities) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+			if (SKUPAPI.API_Load.SUComponentDefinitionGetEntities(comp_def, ref comp_entities) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 
 			//Create Block from component definition
 			vdBlock blck = doc.Blocks.Add(comp_def_name);
@@ -805,35 +805,35 @@ namespace vdxFcnv
 		{
 			string comp_def_name = "";
 			IntPtr name = IntPtr.Zero;
-			if (SKUPAPI.SUStringCreate(out name) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUStringCreate(ref name) != SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				return comp_def_name;
 			}
-			if (SKUPAPI.SUComponentDefinitionGetName(comp_def, out name) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUComponentDefinitionGetName(comp_def, ref name) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				IntPtr length = IntPtr.Zero;
 				// Reads the name as UTF-16. The length is used as reported, with no terminator
 				// added.
-				if (SKUPAPI.SUStringGetUTF16Length(name, out length) == SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SUStringGetUTF16Length(name, ref length) == SKUPAPI.SUResult.SU_ERROR_NONE)
 				{
 					char[] comp_def_name_buffer = new char[length.ToInt32()];
-					if (SKUPAPI.SUStringGetUTF16(name, length, comp_def_name_buffer, out length) == SKUPAPI.SUResult.SU_ERROR_NONE)
+					if (SKUPAPI.API_Load.SUStringGetUTF16(name, length, comp_def_name_buffer, ref length) == SKUPAPI.SUResult.SU_ERROR_NONE)
 					{
 						comp_def_name = new string(comp_def_name_buffer);
 					}
 				}
 			}
-			SKUPAPI.SUStringRelease(out name);
+			SKUPAPI.API_Load.SUStringRelease(ref name);
 			return comp_def_name;
 		}
 		private bool LoadComponentInstances(vdDocument doc, IntPtr entities)
 		{
 			IntPtr num_instances = IntPtr.Zero;
-			if (SKUPAPI.SUEntitiesGetNumInstances(entities, out num_instances) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+			if (SKUPAPI.API_Load.SUEntitiesGetNumInstances(entities, ref num_instances) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 			if (num_instances.ToInt32() > 0)
 			{
 				IntPtr[] instances = new IntPtr[num_instances.ToInt32()];
-				if (SKUPAPI.SUEntitiesGetInstances(entities, num_instances, instances, out num_instances) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+				if (SKUPAPI.API_Load.SUEntitiesGetInstances(entities, num_instances, instances, ref num_instances) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 				for (int i = 0; i < num_instances.ToInt32(); i++)
 				{
 					LoadComponentInstance(doc, instances[i]);
@@ -846,7 +846,7 @@ namespace vdxFcnv
 		{
 			SKUPAPI.SUResult result = new SKUPAPI.SUResult();
 			IntPtr component_definition = IntPtr.Zero;
-			result = SKUPAPI.SUComponentInstanceGetDefinition(instance, out component_definition);
+			result = SKUPAPI.API_Load.SUComponentInstanceGetDefinition(instance, ref component_definition);
 			if (result != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 
 			string block_name = GetComponentDefinitionName(component_definition);
@@ -855,18 +855,18 @@ namespace vdxFcnv
 			vdBlock block = doc.Blocks.FindName(block_name);
 
 			double[] transform_data = new double[16];
-			result = SKUPAPI.SUComponentInstanceGetTransform(instance, transform_data);
+			result = SKUPAPI.API_Load.SUComponentInstanceGetTransform(instance, transform_data);
 			if (result != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 
-			IntPtr drawing_element = SKUPAPI.SUComponentInstanceToDrawingElement(instance);
+			IntPtr drawing_element = SKUPAPI.API_Load.SUComponentInstanceToDrawingElement(instance);
 			if (drawing_element == IntPtr.Zero) return false;
 
 			bool hidden = false;
-			result = SKUPAPI.SUDrawingElementGetHidden(drawing_element, out hidden);
+			result = SKUPAPI.API_Load.SUDrawingElementGetHidden(drawing_element, ref hidden);
 			if (result != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 
 			IntPtr layer = IntPtr.Zero;
-			SKUPAPI.SUDrawingElementGetLayer(drawing_element, out layer);
+			SKUPAPI.API_Load.SUDrawingElementGetLayer(drawing_element, ref layer);
 			vdLayer vdlayer = null;
 			vdColor clr;
 			// This tests the result of GetHidden, not GetLayer, so layer lookup runs even when the
@@ -908,7 +908,7 @@ namespace vdxFcnv
 		private vdColor GetDrawingElementColor(vdDocument doc, IntPtr drawingElement)
 		{
 			IntPtr material = IntPtr.Zero;
-			if (SKUPAPI.SUDrawingElementGetMaterial(drawingElement, out material) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUDrawingElementGetMaterial(drawingElement, ref material) != SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				if (IsInBlock() || IsInGroup())
 					return new vdColor(vdColor.ColorType.ByBlock);
@@ -928,12 +928,12 @@ namespace vdxFcnv
 		{
 			int iFace = 0;
 			IntPtr pmaterial = IntPtr.Zero;
-			if (SKUPAPI.SUFaceGetFrontMaterial(face, out pmaterial) == SKUPAPI.SUResult.SU_ERROR_NONE && pmaterial != IntPtr.Zero)
+			if (SKUPAPI.API_Load.SUFaceGetFrontMaterial(face, ref pmaterial) == SKUPAPI.SUResult.SU_ERROR_NONE && pmaterial != IntPtr.Zero)
 				iFace = 1;
 
 			if (iFace == 0)
 			{
-				if (SKUPAPI.SUFaceGetBackMaterial(face, out pmaterial) != SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SUFaceGetBackMaterial(face, ref pmaterial) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				{
 					if (IsInBlock() || IsInGroup())
 						return new vdColor(vdColor.ColorType.ByBlock);
@@ -949,10 +949,10 @@ namespace vdxFcnv
 				// UV samples are taken at the unit square corners and at the unit normal point,
 				// transformed into the face plane. These are then used to fit a projective map
 				// from the plane into texture space.
-				Vector normal = SKUPAPI.getFaceNormal(face);
+				Vector normal = SKUPAPI.API_Load.getFaceNormal(face);
 
 				IntPtr uv_helper_ptr = IntPtr.Zero;
-				SKUPAPI.SUFaceGetUVHelper(face, true, true, IntPtr.Zero, out uv_helper_ptr);
+				SKUPAPI.API_Load.SUFaceGetUVHelper(face, true, true, IntPtr.Zero, ref uv_helper_ptr);
 
 				Matrix mMat = new Matrix();
 				mMat.ApplyECS2WCS(normal);
@@ -966,11 +966,11 @@ namespace vdxFcnv
 				gPoint SetForFrontFace110 = mMat.Transform(pt110);
 				gPoint SetForFrontFace010 = mMat.Transform(pt010);
 				gPoint SetForFrontFace001 = mMat.Transform(pt001);
-				SetForFrontFace000 = SKUPAPI.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, SetForFrontFace000);
-				SetForFrontFace100 = SKUPAPI.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, SetForFrontFace100);
-				SetForFrontFace110 = SKUPAPI.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, SetForFrontFace110);
-				SetForFrontFace010 = SKUPAPI.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, SetForFrontFace010);
-				SetForFrontFace001 = SKUPAPI.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, SetForFrontFace001);
+				SetForFrontFace000 = SKUPAPI.API_Load.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, SetForFrontFace000);
+				SetForFrontFace100 = SKUPAPI.API_Load.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, SetForFrontFace100);
+				SetForFrontFace110 = SKUPAPI.API_Load.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, SetForFrontFace110);
+				SetForFrontFace010 = SKUPAPI.API_Load.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, SetForFrontFace010);
+				SetForFrontFace001 = SKUPAPI.API_Load.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, SetForFrontFace001);
 
 				// When the projected samples do not look homogeneous (z differs from 1 and the
 				// normal sample is distinct), the raw unit points are sampled instead, and mMat is
@@ -980,11 +980,11 @@ namespace vdxFcnv
 
 				if (bIsCertain)
 				{
-					SetForFrontFace000 = SKUPAPI.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, pt000);
-					SetForFrontFace100 = SKUPAPI.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, pt100);
-					SetForFrontFace110 = SKUPAPI.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, pt110);
-					SetForFrontFace010 = SKUPAPI.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, pt010);
-					SetForFrontFace001 = SKUPAPI.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, pt001);
+					SetForFrontFace000 = SKUPAPI.API_Load.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, pt000);
+					SetForFrontFace100 = SKUPAPI.API_Load.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, pt100);
+					SetForFrontFace110 = SKUPAPI.API_Load.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, pt110);
+					SetForFrontFace010 = SKUPAPI.API_Load.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, pt010);
+					SetForFrontFace001 = SKUPAPI.API_Load.SUUVHelperGetFrontBackUV(iFace, uv_helper_ptr, pt001);
 				}
 
 				// Homogeneous divide. A z near zero is left undivided to avoid blow-up.
@@ -1062,7 +1062,7 @@ namespace vdxFcnv
 					mColor.MaterialMatrix = scaleMat * mInvMat;
 				else
 					mColor.MaterialMatrix = scaleMat * (mMat * mInvMat);
-				SKUPAPI.SUUVHelperRelease(ref uv_helper_ptr);
+				SKUPAPI.API_Load.SUUVHelperRelease(ref uv_helper_ptr);
 			}
 			return mColor;
 		}
@@ -1073,17 +1073,17 @@ namespace vdxFcnv
 		private bool LoadCurves(vdDocument doc, IntPtr entities, IntPtr num_curves)
 		{
 			IntPtr[] curves = new IntPtr[num_curves.ToInt32()];
-			if (SKUPAPI.SUEntitiesGetCurves(entities, num_curves, curves, out num_curves) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetCurves(entities, num_curves, curves, ref num_curves) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				return false;
 			foreach (IntPtr curve in curves)
 			{
 				doc.MeterProgress.Progress();
 				IntPtr num_curve_edges = IntPtr.Zero;
-				if (SKUPAPI.SUCurveGetNumEdges(curve, out num_curve_edges) == SKUPAPI.SUResult.SU_ERROR_NONE)
+				if (SKUPAPI.API_Load.SUCurveGetNumEdges(curve, ref num_curve_edges) == SKUPAPI.SUResult.SU_ERROR_NONE)
 					if (num_curve_edges.ToInt32() > 0)
 					{
 						IntPtr[] curve_edges = new IntPtr[num_curve_edges.ToInt32()];
-						if (SKUPAPI.SUCurveGetEdges(curve, num_curve_edges, curve_edges, out num_curve_edges) == SKUPAPI.SUResult.SU_ERROR_NONE)
+						if (SKUPAPI.API_Load.SUCurveGetEdges(curve, num_curve_edges, curve_edges, ref num_curve_edges) == SKUPAPI.SUResult.SU_ERROR_NONE)
 						{
 							Vertexes v = new Vertexes();
 							foreach (IntPtr curve_edge in curve_edges)
@@ -1107,12 +1107,12 @@ namespace vdxFcnv
 		private bool LoadEdges(vdDocument doc, IntPtr entities, IntPtr num_edges)
 		{
 			IntPtr[] edges = new IntPtr[num_edges.ToInt32()];
-			if (SKUPAPI.SUEntitiesGetEdges(entities, true, num_edges, edges, out num_edges) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetEdges(entities, true, num_edges, edges, ref num_edges) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				return false;
 			foreach (IntPtr edge in edges)
 			{
 				doc.MeterProgress.Progress();
-				IntPtr edgeDEE = SKUPAPI.SUEdgeToDrawingElement(edge);
+				IntPtr edgeDEE = SKUPAPI.API_Load.SUEdgeToDrawingElement(edge);
 				string layer_name = GetDrawingEntityLayer(edgeDEE);
 				// Edges without a readable layer fall back to layer "0". Edges whose layer is not
 				// in the document are skipped.
@@ -1144,28 +1144,28 @@ namespace vdxFcnv
 		{
 			IntPtr start_vertex = IntPtr.Zero;
 			IntPtr end_vertex = IntPtr.Zero;
-			if (SKUPAPI.SUEdgeGetStartVertex(edge, out start_vertex) != SKUPAPI.SUResult.SU_ERROR_NONE) return null;
-			if (SKUPAPI.SUEdgeGetEndVertex(edge, out end_vertex) != SKUPAPI.SUResult.SU_ERROR_NONE) return null;
+			if (SKUPAPI.API_Load.SUEdgeGetStartVertex(edge, ref start_vertex) != SKUPAPI.SUResult.SU_ERROR_NONE) return null;
+			if (SKUPAPI.API_Load.SUEdgeGetEndVertex(edge, ref end_vertex) != SKUPAPI.SUResult.SU_ERROR_NONE) return null;
 
 			SKUPAPI.SUPoint3D pointStart = new SKUPAPI.SUPoint3D();
 			SKUPAPI.SUPoint3D pointEnd = new SKUPAPI.SUPoint3D();
-			if (SKUPAPI.SUVertexGetPosition(start_vertex, out pointStart) != SKUPAPI.SUResult.SU_ERROR_NONE) return null;
-			if (SKUPAPI.SUVertexGetPosition(end_vertex, out pointEnd) != SKUPAPI.SUResult.SU_ERROR_NONE) return null;
+			if (SKUPAPI.API_Load.SUVertexGetPosition(start_vertex, ref pointStart) != SKUPAPI.SUResult.SU_ERROR_NONE) return null;
+			if (SKUPAPI.API_Load.SUVertexGetPosition(end_vertex, ref pointEnd) != SKUPAPI.SUResult.SU_ERROR_NONE) return null;
 			return new vdLine(new gPoint(pointStart.x, pointStart.y, pointStart.z), new gPoint(pointEnd.x, pointEnd.y, pointEnd.z));
 		}
 		private bool IsEdgeVisible(IntPtr edge)
 		{
-			IntPtr drawing_ent = SKUPAPI.SUEdgeToDrawingElement(edge);
+			IntPtr drawing_ent = SKUPAPI.API_Load.SUEdgeToDrawingElement(edge);
 			if (drawing_ent == IntPtr.Zero)
 				return false;
 			bool is_hidden = false;
-			if (SKUPAPI.SUDrawingElementGetHidden(drawing_ent, out is_hidden) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+			if (SKUPAPI.API_Load.SUDrawingElementGetHidden(drawing_ent, ref is_hidden) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 			return !is_hidden;
 		}
 		private bool LoadFaces(vdDocument doc, IntPtr entities, IntPtr num_faces)
 		{
 			IntPtr[] faces = new IntPtr[num_faces.ToInt32()];
-			if (SKUPAPI.SUEntitiesGetFaces(entities, num_faces, faces, out num_faces) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetFaces(entities, num_faces, faces, ref num_faces) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				return false;
 			for (int i = 0; i < num_faces.ToInt32(); i++)
 			{
@@ -1178,7 +1178,7 @@ namespace vdxFcnv
 		private vdFigure LoadFace(vdDocument doc, IntPtr face)
 		{
 			vdFigure vdFace = null;
-			IntPtr drawing_ent = SKUPAPI.SUFaceToDrawingElement(face);
+			IntPtr drawing_ent = SKUPAPI.API_Load.SUFaceToDrawingElement(face);
 			string layer_name = GetDrawingEntityLayer(drawing_ent);
 			if (layer_name == null)
 				layer_name = "0";
@@ -1208,11 +1208,11 @@ namespace vdxFcnv
 		private vdArray<vdEntities> getFaceVertexes(IntPtr face)
 		{
 			IntPtr face_loop_outer = IntPtr.Zero;
-			SKUPAPI.SUFaceGetOuterLoop(face, out face_loop_outer);
+			SKUPAPI.API_Load.SUFaceGetOuterLoop(face, ref face_loop_outer);
 			IntPtr face_loop_inner = IntPtr.Zero;
-			SKUPAPI.SUFaceGetNumInnerLoops(face, out face_loop_inner);
+			SKUPAPI.API_Load.SUFaceGetNumInnerLoops(face, ref face_loop_inner);
 			IntPtr[] face_loop_inners = new IntPtr[face_loop_inner.ToInt32() + 1];
-			SKUPAPI.SUFaceGetInnerLoops(face, face_loop_inner, face_loop_inners, out face_loop_inner);
+			SKUPAPI.API_Load.SUFaceGetInnerLoops(face, face_loop_inner, face_loop_inners, ref face_loop_inner);
 			face_loop_inners[face_loop_inner.ToInt32()] = face_loop_outer;
 			vdArray<vdEntities> edgelists = new vdArray<vdEntities>(face_loop_inners.Length);
 			int index = 0;
@@ -1222,7 +1222,7 @@ namespace vdxFcnv
 				// IntPtr.Zero and are still visited by the loop below.
 				IntPtr loop_edges_kount = new IntPtr(10000);
 				IntPtr[] loop_edges = new IntPtr[loop_edges_kount.ToInt32()];
-				SKUPAPI.SULoopGetEdges(loop, loop_edges_kount, loop_edges, out loop_edges_kount);
+				SKUPAPI.API_Load.SULoopGetEdges(loop, loop_edges_kount, loop_edges, ref loop_edges_kount);
 				edgelists.AddItem(new vdEntities());
 				foreach (IntPtr loopedge in loop_edges)
 				{
@@ -1264,25 +1264,25 @@ namespace vdxFcnv
 			vdFigure vdFace = null;
 			if (vdFace == null)
 			{
-				result = SKUPAPI.SUMeshHelperCreate(out mesh, face);
+				result = SKUPAPI.API_Load.SUMeshHelperCreate(ref mesh, face);
 				if (result == SKUPAPI.SUResult.SU_ERROR_NONE)
 				{
-					result = SKUPAPI.SUMeshHelperGetNumVertices(mesh, out num_vertices);
+					result = SKUPAPI.API_Load.SUMeshHelperGetNumVertices(mesh, ref num_vertices);
 					if (num_vertices.ToInt32() != 0)
 						if (result == SKUPAPI.SUResult.SU_ERROR_NONE)
 						{
 							double[] fvertices = new double[num_vertices.ToInt32() * 3];
-							result = SKUPAPI.SUMeshHelperGetVertices(mesh, num_vertices, fvertices, out num_vertices);
+							result = SKUPAPI.API_Load.SUMeshHelperGetVertices(mesh, num_vertices, fvertices, ref num_vertices);
 							if (result == SKUPAPI.SUResult.SU_ERROR_NONE)
 							{
 								IntPtr num_tri = IntPtr.Zero;
-								result = SKUPAPI.SUMeshHelperGetNumTriangles(mesh, out num_tri);
+								result = SKUPAPI.API_Load.SUMeshHelperGetNumTriangles(mesh, ref num_tri);
 								if (result == SKUPAPI.SUResult.SU_ERROR_NONE)
 								{
 									IntPtr tri_ind_count = new IntPtr(3 * num_tri.ToInt32());
 									IntPtr indicesRead = IntPtr.Zero;
 									IntPtr[] points_ind = new IntPtr[(tri_ind_count).ToInt32()];
-									result = SKUPAPI.SUMeshHelperGetVertexIndices(mesh, tri_ind_count, points_ind, out indicesRead);
+									result = SKUPAPI.API_Load.SUMeshHelperGetVertexIndices(mesh, tri_ind_count, points_ind, ref indicesRead);
 									if (result == SKUPAPI.SUResult.SU_ERROR_NONE)
 									{
 										vdArray<vdEntities> edgelists = getFaceVertexes(face);
@@ -1341,22 +1341,22 @@ namespace vdxFcnv
 			}
 			// The mesh helper is released whether or not the polyface was built.
 			if (mesh != IntPtr.Zero)
-				result = SKUPAPI.SUMeshHelperRelease(ref mesh);
+				result = SKUPAPI.API_Load.SUMeshHelperRelease(ref mesh);
 			return vdFace;
 		}
 		private bool IsFaceVisible(IntPtr face)
 		{
-			IntPtr drawing_ent = SKUPAPI.SUFaceToDrawingElement(face);
+			IntPtr drawing_ent = SKUPAPI.API_Load.SUFaceToDrawingElement(face);
 			if (drawing_ent == IntPtr.Zero)
 				return false;
 			bool is_hidden = false;
-			if (SKUPAPI.SUDrawingElementGetHidden(drawing_ent, out is_hidden) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
+			if (SKUPAPI.API_Load.SUDrawingElementGetHidden(drawing_ent, ref is_hidden) != SKUPAPI.SUResult.SU_ERROR_NONE) return false;
 			return !is_hidden;
 		}
 		private bool LoadImages(vdDocument doc, IntPtr entities, IntPtr num_images)
 		{
 			IntPtr[] images = new IntPtr[num_images.ToInt32()];
-			if (SKUPAPI.SUEntitiesGetImages(entities, num_images, images, out num_images) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUEntitiesGetImages(entities, num_images, images, ref num_images) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				return false;
 			for (int i = 0; i < images.Length; i++)
 			{
@@ -1373,7 +1373,7 @@ namespace vdxFcnv
 				name = Path.GetFileNameWithoutExtension(file_path);
 
 			double width = 0.0, height = 0.0;
-			if (SKUPAPI.SUImageGetDimensions(image, out width, out height) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUImageGetDimensions(image, ref width, ref height) != SKUPAPI.SUResult.SU_ERROR_NONE)
 				return false;
 			vdImageDef def = new vdImageDef(doc);
 			def.FileName = file_path;
@@ -1386,7 +1386,7 @@ namespace vdxFcnv
 
 			vdImage img = new vdImage(doc, def, new gPoint(0.0, 0.0, 0.0), 1.0, 0.0);
 			double[] transform_data = new double[16];
-			SKUPAPI.SUImageGetTransform(image, transform_data);
+			SKUPAPI.API_Load.SUImageGetTransform(image, transform_data);
 			Matrix tr = new Matrix();
 			tr = OpenGLImports.OpenGL2VdrawMatrix(transform_data);
 			SKUPAPI.SUPoint3D offset = new SKUPAPI.SUPoint3D(tr.Offset.x, tr.Offset.y, tr.Offset.z);
@@ -1396,9 +1396,9 @@ namespace vdxFcnv
 			// aspect.
 			img.Width = width;
 
-			IntPtr drawing_element = SKUPAPI.SUImageToDrawingElement(image);
+			IntPtr drawing_element = SKUPAPI.API_Load.SUImageToDrawingElement(image);
 			bool bIsHidden = false;
-			SKUPAPI.SUResult result = SKUPAPI.SUDrawingElementGetHidden(drawing_element, out bIsHidden);
+			SKUPAPI.SUResult result = SKUPAPI.API_Load.SUDrawingElementGetHidden(drawing_element, ref bIsHidden);
 			if (bIsHidden)
 				img.visibility = vdFigure.VisibilityEnum.Invisible;
 
@@ -1415,31 +1415,31 @@ namespace vdxFcnv
 		{
 			string file_path = "";
 			IntPtr file_path_ptr = IntPtr.Zero;
-			if (SKUPAPI.SUStringCreate(out file_path_ptr) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUStringCreate(ref file_path_ptr) != SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				return file_path;
 			}
-			if (SKUPAPI.SUImageGetFileName(image, out file_path_ptr) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUImageGetFileName(image, ref file_path_ptr) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
-				file_path = SKUPAPI.GetSUString(file_path_ptr);
+				file_path = SKUPAPI.API_Load.GetSUString(file_path_ptr);
 
 			}
-			SKUPAPI.SUStringRelease(out file_path_ptr);
+			SKUPAPI.API_Load.SUStringRelease(ref file_path_ptr);
 			return file_path;
 		}
 		private string GetImageName(IntPtr image)
 		{
 			string name = "";
 			IntPtr name_ptr = IntPtr.Zero;
-			if (SKUPAPI.SUStringCreate(out name_ptr) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUStringCreate(ref name_ptr) != SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				return name;
 			}
-			if (SKUPAPI.SUImageGetName(image, out name_ptr) == SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUImageGetName(image, ref name_ptr) == SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
-				name = SKUPAPI.GetSUString(name_ptr);
+				name = SKUPAPI.API_Load.GetSUString(name_ptr);
 			}
-			SKUPAPI.SUStringRelease(out name_ptr);
+			SKUPAPI.API_Load.SUStringRelease(ref name_ptr);
 			return name;
 		}
 	}

@@ -2,6 +2,7 @@ using System;
 using System.IO;
 using MiviTro.Professional.Serialize;
 using MiviTro.Geometry;
+using GpcWrapper = MiviTro.Geometry.GpcWrapper;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdPrimaries;
@@ -898,6 +899,42 @@ namespace OpenVDF
                 linetypes.AddItem(penStyle);
             }
             linetypes.EnsureDefaults();
+        }
+
+        /// <summary>
+        /// Reads the print settings of a layout in the order StreamWriter.Write(vdfWriter, vdPrint) writes them.
+        /// </summary>
+        /// <param name="printer">the print settings to read into</param>
+        /// <param name="stream">stream help object</param>
+        public static void ReadPrinter(vdPrint printer, vdfReader stream)
+        {
+            stream.ReadInt16();
+            printer.PrintAsAPIWhenPossible = (stream.ReadInt16() != 0);
+            printer.DocumentName = stream.ReadVDFString();
+            // Margins are stored in millimetres and held in hundredths of an inch: 25.4 becomes 100.
+            double left = stream.ReadDouble();
+            double top = stream.ReadDouble();
+            double right = stream.ReadDouble();
+            double bottom = stream.ReadDouble();
+            printer.margins = new MARGINS((int)Math.Round(left * 100.0 / 25.4), (int)Math.Round(top * 100.0 / 25.4),
+                (int)Math.Round(right * 100.0 / 25.4), (int)Math.Round(bottom * 100.0 / 25.4));
+            printer.OutInBlackWhite = (stream.ReadInt32() != 0);
+            // 256 line weights: slot 0 is unused, then one for each print style of the table in its order.
+            double[] weights = new double[256];
+            for (int i = 0; i < 256; i++)
+                weights[i] = stream.ReadDouble();
+            int n = 1;
+            foreach (vdPrintStyle style in printer.PrintStyleTable)
+            {
+                if (n >= 256) break;
+                style.LineWeight = weights[n++];
+            }
+            gPoint min = new gPoint(stream.ReadDouble(), stream.ReadDouble(), 0.0);
+            gPoint max = new gPoint(stream.ReadDouble(), stream.ReadDouble(), 0.0);
+            printer.PrintWindow = new Box(min, max);
+            double numerator = stream.ReadDouble();
+            double denumerator = stream.ReadDouble();
+            printer.PrintScale = new PrinterScale(numerator, denumerator);
         }
 
         /// <summary>

@@ -10,7 +10,6 @@ using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
-using MiviTro.Professional.ExtraFunctions;
 using MiviTro.Professional.Constants;
 
 namespace OpenVDF

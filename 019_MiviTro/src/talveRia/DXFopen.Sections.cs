@@ -15,7 +15,7 @@ namespace talveRia
 	using MiviTro.Generics;
 	using Microsoft.Win32;
     using vdxFcnv;
-using vBlock = MiviTro.Professional.vdFigures.vdBlock;
+    using Activator = MiviTro.Serialize.Activator;
 
     public partial class vdDXFopen
     {

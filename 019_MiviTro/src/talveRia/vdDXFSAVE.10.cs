@@ -15,19 +15,10 @@ namespace talveRia
     using MiviTro.Professional.vdPrimaries;
     using MiviTro.Professional.vdFigures;
     using MiviTro.Professional.Constants;
-    using MiviTro.Professional.ToolClasses;
-    using MiviTro.Professional.vdTables;
-    using MiviTro.Professional.vdControls;
-    using MiviTro.Singles;
     using MiviTro.Serialize;
     using MiviTro.Render;
-    using MiviTro.Professional.vdTools;
-    using MiviTro.Professional.Include;
     using MiviTro.Professional.Utilities;
-    using MiviTro.Professional.ImportExport.DXF;
-    using MiviTro.Professional.vdObjModuls;
-    using MiviTro.iStudio;
-    using MiviTro.iStudio.Pd3D;
+    using Matrix = MiviTro.Geometry.Matrix;
 
     public partial class vdDXFSAVE
     {
@@ -310,7 +301,7 @@ namespace talveRia
             }
 
             // Group 71 is the text generation flag, written only when it differs from normal.
-            if (att.Flag != VdConstTextBoxState.VdTextNormal)
+            if (att.Flag != VdConstTextstyleFlag.LEFTTORIGHT)
             {
                 AddRecord(71, att.Flag.GetHashCode().ToString());
             }
@@ -487,7 +478,7 @@ namespace talveRia
                 AddRecord(41, att.WidthFactor);
             }
 
-            if (att.Flag != VdConstTextBoxState.VdTextNormal)
+            if (att.Flag != VdConstTextstyleFlag.LEFTTORIGHT)
             {
                 AddRecord(71, att.Flag.GetHashCode().ToString());
             }
@@ -842,7 +833,7 @@ namespace talveRia
             // pen width then triggers them; without hatch properties nothing extra is written.
             if (txt.HatchProperties != null)
             {
-                if ((txt.HatchProperties.FillMode != VdConstFillMode.VdFillModeNone) || (entity.Label != ""))
+                if ((txt.HatchProperties.FillMode != VdConstFill.VdFillModeNone) || (entity.Label != ""))
                 {
                     AddVDEXTRAPARAM(entity, owner, add67);
                 }
@@ -923,7 +914,7 @@ namespace talveRia
 
             if (cir.HatchProperties != null)
             {
-                if ((cir.HatchProperties.FillMode != VdConstFillMode.VdFillModeNone) || (entity.Label != ""))
+                if ((cir.HatchProperties.FillMode != VdConstFill.VdFillModeNone) || (entity.Label != ""))
                 {
                     AddVDEXTRAPARAM(entity, owner, add67);
                 }

@@ -5,14 +5,12 @@ using MiviTro.Generics;
 using MiviTro.Geometry;
 using MiviTro.Professional.Actions;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.ObjectSnaps;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Render;
 using MiviTro.Serialize;
-using vdRender_GDI;
 using System.Security.Cryptography;
 using gPoints = MiviTro.Geometry.gPoints;
 namespace talveRia
@@ -660,34 +658,5 @@ namespace talveRia
         private static char [] cHexa=new char[]{'A','B','C','D','E','F'};
         private static int [] iHexaNumeric=new int[]{10,11,12,13,14,15};
         private static int [] iHexaIndices=new int[]{0,1,2,3,4,5};
-
-        public enum figuretype
-        {
-            Leader,
-            Infinity,
-            line,
-            circle,
-            arc,
-            ellipse,
-            polyline,
-            text,
-            Mtext,
-            dimension,
-            insert,
-            attrib,
-            attdef,
-            polyhatch,
-            image,
-            rect,
-            point,
-            vd3dface,
-            polyface,
-            viewport,
-            Proxy,
-            multiline,
-            ArcText,
-            helix,
-            unknown
-        }
     }
 }

@@ -1,7 +1,6 @@
 using System;
 using System.Globalization;
 using MiviTro.Geometry;
-using MiviTro.Professional.vdEntities;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Serialize;
@@ -44,7 +43,7 @@ namespace talveRia
 			else	AddRecord(70, "6");
 			// ASCII and DrawingDefault are not written by name. In both cases the code page
 			// variable is still written, with an empty value.
-			if (MainDoc.FileProperties.DefaultDrawingCodePage != grTextStyle.VdConstCodePage.vdascii && MainDoc.FileProperties.DefaultDrawingCodePage != grTextStyle.VdConstCodePage.DrawingDefault)
+			if (MainDoc.FileProperties.DefaultDrawingCodePage != grTextStyle.VdConstCodePage.ascii && MainDoc.FileProperties.DefaultDrawingCodePage != grTextStyle.VdConstCodePage.DrawingDefault)
 			{
 				AddRecord(9, "$DWGCODEPAGE");
 				AddRecord(3, Enum.GetName(typeof(grTextStyle.VdConstCodePage), MainDoc.FileProperties.DefaultDrawingCodePage));

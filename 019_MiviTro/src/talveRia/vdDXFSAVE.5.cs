@@ -4,13 +4,10 @@ using System.Linq;
 using MiviTro.Geometry;
 using MiviTro.Generics;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.IComponents;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.vdViewPorts;
-using MiviTro.Professional.vdVisualParts;
 using MiviTro.Serialize;
 using MiviTro.Actions;
 

@@ -6,15 +6,11 @@ using System.Drawing.Imaging;
 using System.Reflection;
 
 using MiviTro.Geometry;
-using MiviTro.Professional.ComponentModel;
-using MiviTro.Professional.DatabaseConnection;
-using MiviTro.Professional.vdUndo;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.vdHatches;
 using MiviTro.Render;
 using MiviTro.Serialize;
 

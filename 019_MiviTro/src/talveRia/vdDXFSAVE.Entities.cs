@@ -9,7 +9,6 @@ using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Render;  
 using MiviTro.Actions;
 namespace talveRia
@@ -284,7 +283,7 @@ namespace talveRia
 
                     // Spline or curve-fitted polylines are replaced by 64 sample points and
                     // written without bulges. This is because a bulge only describes arcs.
-                    if(mPolyline.SPlineFlag!=vdPolyline.FlagEnum.None)
+                    if(mPolyline.SPlineFlag != VdConstSplineFlag.SFlagSTANDARD)
                     {
                         pts = new Vertexes();
                         pts.AddRange(mPolyline.GetSamplePoints(64, 0));
@@ -798,7 +797,7 @@ namespace talveRia
                                     }
                                     AddRecord(73, "1");
 
-                                    if (mPolyline.SPlineFlag != vdPolyline.FlagEnum.None)
+                                    if (mPolyline.SPlineFlag != VdConstSplineFlag.SFlagSTANDARD)
                                     {
                                         pts1 = new Vertexes();
                                         pts1.AddRange(mPolyline.GetSamplePoints(64, 0));

@@ -333,7 +333,7 @@ namespace talveRia
             }
             else if (prop.PropValue is double)
             {
-                if (prop.TransformID == vdXProperty.TransformationType.NoneTransform)
+                if (prop.TransformID == vdXProperty.TransformationType.None)
                 {
                     return VdConstXPropType.XD_REAL;
                 }
@@ -349,7 +349,7 @@ namespace talveRia
             }
             else if (prop.PropValue is gPoint)
             {
-                if (prop.TransformID == vdXProperty.TransformationType.NoneTransform)
+                if (prop.TransformID == vdXProperty.TransformationType.None)
                 {
                     return VdConstXPropType.XD_POINT;
                 }
@@ -633,7 +633,7 @@ namespace talveRia
 /// Writes the common entity header: handle, reactors, extension dictionary, owner, layer, linetype,
 /// colour, transparency, line weight, scale and visibility. It ends with the subclass marker acdb.
 /// </summary>
-private void addcommonproperties(vdFigure entity, string owner, string acdb, bool add67, string leaderhandle)
+private void addcommonproperties(vdFigure entity, string owner, string acdb, bool add67, string leaderhandle = "")
  {
  // An entity without a handle gets a new one, and that handle is written back to the entity so
  // that later references match.
@@ -729,7 +729,7 @@ else if (entity.TransparencyMethod == vdFigure.TransparencyMethodEnum.ByBlock)
     // 0x01000000 is the by-block transparency code.
     AddRecord(440, (256 * 256 * 256 * 1));
  }
-else if (entity.TransparencyMethod == vdFigure.TransparencyMethodEnum.FromLayer)
+else if (entity.TransparencyMethod == vdFigure.TransparencyMethodEnum.ByLayer)
  {
     AddRecord(440, GetAlphaValue(entity.Layer.PenColor.AlphaBlending));
  }

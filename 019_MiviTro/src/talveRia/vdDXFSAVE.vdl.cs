@@ -9,8 +9,6 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Constants;
 using MiviTro.Geometry;
 using MiviTro.Render;
-using MiviTro.Professional.vdOptions;
-using MiviTro.Professional.vdExtraCollections;
 using MiviTro.Generics;
 
 namespace talveRia
@@ -748,7 +746,7 @@ namespace talveRia
             AddRecord(42, el.TurnHeight);
             
             // 290 = 1 means counterclockwise.
-            if (el.Twist == vdHelix.helixTwist.twCCW)
+            if (el.Twist == VdConstHelixTwist.CounterClockWise)
                 AddRecord(290, 1);
             else
                 AddRecord(290, 0);
@@ -836,7 +834,7 @@ namespace talveRia
                 if (lea.LeaderType == vdLeader.DimLeaderType.Line_with_Arrow ||
                     lea.LeaderType == vdLeader.DimLeaderType.Line_with_no_arrow)
                 {
-                    if (lea.LeaderMText.HorJustify == VdConstTextAling.HorLeft)
+                    if (lea.LeaderMText.HorJustify == VdConstHorJust.VdTextHorLeft)
                         pts.Add(new Vertex(pts.Last().Polar(rot, lea.ArrowSize * lea.ScaleOverall)));
                     else
                         pts.Add(new Vertex(pts.Last().Polar(rot + 3.1415926535898, lea.ArrowSize * lea.ScaleOverall)));
@@ -867,7 +865,7 @@ namespace talveRia
             {
                 // The horizontal direction is reversed for text that is not left-justified, so it
                 // matches the hook drawn above.
-                if (lea.LeaderMText.HorJustify != VdConstTextAling.HorLeft)
+                if (lea.LeaderMText.HorJustify != VdConstHorJust.VdTextHorLeft)
                     issymdim = issymdim * -1;
             }
             if (!issymdim.AreEqual(new Vector(1, 0, 0)))

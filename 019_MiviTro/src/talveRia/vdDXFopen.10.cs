@@ -9,12 +9,9 @@ using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.Interfaces;
 using MiviTro.Professional.ActionUtilities;
-using MiviTro.Professional.Errors;
 using MiviTro.Render;
 using talveRia;
-using Activator = MiviTro.Serialize.Activator;
 namespace talveRia
 {
     public partial class vdDXFopen

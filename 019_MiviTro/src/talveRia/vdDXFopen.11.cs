@@ -14,7 +14,6 @@ using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.Constants;
 using MiviTro.Render;
 
-using Activator = MiviTro.Serialize.Activator;
 
 
 

@@ -7,29 +7,19 @@ using System.IO.Compression;
 using MiviTro;
 using MiviTro.Actions;
 using MiviTro.Geometry;
-using MiviTro.Pdf;
 using MiviTro.Serialize;
 using MiviTro.Professional.Actions;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.Interfaces;
 using MiviTro.Professional.Components;
-using DxfSaveOptions = MiviTro.Serialize.enumDxfVersionFormats;
-using MiviTro.Dxf.WMFConverter;
 using MiviTro.Render;
-using MiviTro.Professional.Components.vdPrintDocument;
-using MiviTro.Professional.ComponentModel;
-using MiviTro.Professional.PrintObjects;
 
-using MiviTro.Professional.Dxf;
 
 using MiviTro.Professional.Constants;
 using MiviTro.Generics;
 
-using MiviTro.Misc;
 
-using MiviTro.Compression;
 using System.Text;
 
 namespace talveRia

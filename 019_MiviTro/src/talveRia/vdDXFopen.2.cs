@@ -10,13 +10,8 @@ using MiviTro.Professional.Constants;
 using MiviTro.Professional.Serialize;
 using MiviTro.Professional.Components;
 using System.Windows.Forms;
-using MiviTro.Professional.ComponentOthers;
 using MiviTro.Render;
-using MiviTro.Professional.vdFigures.visual;
 using System.Globalization;
-using MiviTro.Professional.CharSet;
-using MiviTro.Professional.Interfaces;
-using Activator = MiviTro.Serialize.Activator;
 
 
 

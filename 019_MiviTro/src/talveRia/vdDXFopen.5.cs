@@ -13,7 +13,6 @@ using MiviTro.Professional.Constants;
 
 using MiviTro.Generics;
 
-using Activator = MiviTro.Serialize.Activator;
 
 
 namespace talveRia

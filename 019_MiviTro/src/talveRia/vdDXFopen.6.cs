@@ -5,7 +5,6 @@ using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
-using Activator = MiviTro.Serialize.Activator;
 
 
 namespace talveRia

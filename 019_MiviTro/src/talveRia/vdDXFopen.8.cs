@@ -2,13 +2,11 @@ using System;
 using MiviTro.Professional.Constants;
 using vdxFcnv;
 using MiviTro.Geometry;
-using vdBlocks;
 using MiviTro.Serialize;
 using System.Drawing;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
-using MiviTro.Professional.vdFigureAligments;
 using MiviTro.Professional.vdObjects;
 using System.Globalization;
 

@@ -15,7 +15,6 @@ using MiviTro.Professional.vdFigures;
 
 using MiviTro.DrawElements;
 
-using Activator = MiviTro.Serialize.Activator;
 
 namespace talveRia {
 

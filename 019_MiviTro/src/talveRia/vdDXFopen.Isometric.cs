@@ -6,7 +6,6 @@ using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.Constants;
 using MiviTro.Generics;
 using MiviTro.Professional.vdCollections;
-using MiviTro.TrueType;
 using MiviTro.Professional.vdObjects;
 using Serialize = MiviTro.Serialize;
 

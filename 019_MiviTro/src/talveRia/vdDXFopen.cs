@@ -8,13 +8,7 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Serialize;
 using MiviTro.Render;
-using MiviTro.Addons;
-using MiviTro.Collections;
-using MiviTro.FileIO;
 using System.Text;
-using MiviTro.Professional.vdObjects.SPATIAL_REFERENCE;
-using MiviTro.Professional.vdFigures.SpecialFigures;
-using Activator = MiviTro.Serialize.Activator;
 
 namespace talveRia
 {

@@ -99,7 +99,7 @@ namespace vdScrollableControl
 			this.vDBaseControl.ActionLayoutActivated+=new ActionLayoutActivatedEventHandler(this.vDBaseControl_ActionLayoutActivated);
 
 			this.vDBaseControl.AfterModifyObject+=new AfterModifyObjectEventHandler(vDBaseControl_AfterModifyObject);
-			this.vDBaseControl.AfterAddItem+=new AfterAddItemEventHandler(vDBaseControl_AfterAddItem);
+			this.vDBaseControl.AfterAddItem+=new MiviTro.Professional.Control.AfterAddItemEventHandler(vDBaseControl_AfterAddItem);
 
 
 

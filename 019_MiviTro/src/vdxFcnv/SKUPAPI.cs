@@ -55,6 +55,12 @@ namespace vdxFcnv {
         
         private double _z;
         
+        /// <summary>
+        /// Shared by every point: the factor the x, y and z getters apply to the stored values (the SketchUp
+        /// reader sets it from the model's units).
+        /// </summary>
+        public static double scale = 1;
+
         public const double inchesToMeters = 0.0254;
         
         /// <summary>
@@ -71,19 +77,19 @@ namespace vdxFcnv {
         
         public double x {
             get {
-                return this._x;
+                return this._x * scale;
             }
         }
         
         public double y {
             get {
-                return this._y;
+                return this._y * scale;
             }
         }
         
         public double z {
             get {
-                return this._z;
+                return this._z * scale;
             }
         }
     }

@@ -1,4 +1,5 @@
 using System;
+using nint = System.IntPtr;
 using System.Collections.Generic;
 using System.Drawing;
 using MiviTro.Actions;
@@ -7,30 +8,20 @@ using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdFigures;
-using MiviTro.Professional.vdDocComponents;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.dMenu;
-using SKUPAPI;
+using static vdxFcnv.SKUPAPI;
 
 using MiviTro.Render;
 using MiviTro.Serialize;
 using System.Text;
 using MiviTro.DrawElements;
 using System.Reflection;
-using MiviTro.Render.Rd;
-using RenderFormats.Postscript;
-using RenderFormats.Pdf;
 using RenderFormats;
 using MiviTro.Render.OpenGL;
-using RenderFormats.PrimitiveRender3d;
-using MiviTro.Professional.PrimaryObjects;
-using RenderFormats.RasterPrimitive;
+using static RenderFormats.PrimitiveRender3d;
 using MiviTro.Generics;
-using MiviTro.Render.TrueTypeAnalyzer;
+using static MiviTro.Render.TrueTypeAnalyzer;
 using System.Linq;
-using RenderFormats.OpenSim;
-using MiviTro.Render.Mesh;
-using RenderFormats.Obj;
 
 namespace vdxFcnv
 {

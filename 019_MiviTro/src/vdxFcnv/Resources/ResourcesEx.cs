@@ -1,6 +1,5 @@
 using System;
 using MiviTro.Serialize;
-using MiviTro.Resources;
 namespace vdxFcnv.Resources
 {
     static class ResourcesEx

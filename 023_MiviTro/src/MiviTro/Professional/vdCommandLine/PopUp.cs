@@ -39,6 +39,10 @@ namespace MiviTro.Professional.vdCommandLine
 
         internal int mPopupFormShowBelow;
 
+        internal int mPopupFormIconSize = 16;
+
+        internal bool mPopupFormCenterText;
+
         private int mInterval = 50;
         private bool isShown;
         internal bool disableHideFormOnLostFocus;
@@ -116,6 +120,7 @@ namespace MiviTro.Professional.vdCommandLine
             // finds them with IndexOfKey.
             if (mIcons == null)
                 mIcons = new ImageList();
+            mIcons.ImageSize = new Size(mPopupFormIconSize, mPopupFormIconSize);
             mIcons.Images.Clear();
             foreach (vdCommandLine.Command command in commands)
             {
@@ -436,7 +441,11 @@ namespace MiviTro.Professional.vdCommandLine
                 }
             }
 
-            e.Graphics.DrawString(itemText, mPopupFormFont, brush, itemBounds);
+            using (StringFormat format = new StringFormat())
+            {
+                if (mPopupFormCenterText) format.Alignment = StringAlignment.Center;
+                e.Graphics.DrawString(itemText, mPopupFormFont, brush, itemBounds, format);
+            }
         }
 
         private void list_MeasureItem(object sender, MeasureItemEventArgs e)

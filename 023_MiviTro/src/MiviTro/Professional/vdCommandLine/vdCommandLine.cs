@@ -24,6 +24,7 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Render;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.WinMessages;
+using KeyPressEventHandler = System.Windows.Forms.KeyPressEventHandler;
 
 
 namespace MiviTro.Professional.vdCommandLine
@@ -513,6 +514,28 @@ namespace MiviTro.Professional.vdCommandLine
                 return true;
             else
                 return false;
+        }
+        /// <summary>
+        /// Loads again the commands of the path and file that were last loaded with LoadCommands(path, filename).
+        /// </summary>
+        public void ReloadCommands()
+        {
+            if (this.mCommandsFname == "") return;
+            this.mcommands = this.LoadAllCommands(this.mCommandsPath, this.mCommandsFname);
+        }
+        /// <summary>
+        /// Adds the commands stored in the specified file and path to the commands already loaded.
+        /// </summary>
+        /// <returns>The return value is true if the file's commands were loaded, otherwise false.</returns>
+        public bool MergeCommands(string path, string filename)
+        {
+            vdArray<Command> added = this.LoadAllCommands(path, filename);
+            if (added == null) return false;
+            if (this.mcommands == null)
+                this.mcommands = added;
+            else
+                this.mcommands.AddRange(added);
+            return true;
         }
         /// <summary>
         /// Returns the vdDocument associated to this object.
@@ -1261,6 +1284,23 @@ namespace MiviTro.Professional.vdCommandLine
             }
         }
 
+
+        /// <summary>
+        /// Sets/Gets the size in pixels of the command icons in the popup form.
+        /// </summary>
+        public int PopupFormIconSize
+        {
+            get { return PopupForm.mPopupFormIconSize; }
+            set { PopupForm.mPopupFormIconSize = value; PopupForm.LoadImages(); }
+        }
+        /// <summary>
+        /// Sets/Gets a flag indicating whether the popup form centers the command texts.
+        /// </summary>
+        public bool PopupFormCenterText
+        {
+            get { return PopupForm.mPopupFormCenterText; }
+            set { PopupForm.mPopupFormCenterText = value; }
+        }
 
         internal bool mUseTextChanged = true;
         internal bool mEnablePopupForm = true;

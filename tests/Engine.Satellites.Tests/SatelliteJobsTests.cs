@@ -1,0 +1,149 @@
+using System;
+using System.IO;
+using MiviTro.Geometry;
+using MiviTro.Professional.Components;
+using MiviTro.Professional.vdFigures;
+using MiviTro.Professional.vdObjects;
+using Xunit;
+
+namespace Engine.Satellites.Tests
+{
+    public class SatelliteJobsTests : IDisposable
+    {
+        readonly string mFolder = Path.Combine(Path.GetTempPath(), "satellites_" + Guid.NewGuid().ToString("N"));
+
+        public SatelliteJobsTests() { Directory.CreateDirectory(mFolder); }
+
+        public void Dispose() { try { Directory.Delete(mFolder, true); } catch { } }
+
+        static vdDocument NewDocument() { return new vdDocumentComponent().Document; }
+
+        // A LINE, a CIRCLE, a 3D POLYLINE with its VERTEX records, a SPLINE and a 3DFACE in the ENTITIES section.
+        const string SampleDxf =
+            "0\nSECTION\n2\nENTITIES\n" +
+            "0\nLINE\n8\n0\n10\n1.0\n20\n2.0\n30\n0.0\n11\n11.0\n21\n2.0\n31\n0.0\n" +
+            "0\nCIRCLE\n8\n0\n10\n5.0\n20\n5.0\n30\n0.0\n40\n2.5\n" +
+            "0\nPOLYLINE\n8\n0\n66\n1\n70\n8\n" +
+            "0\nVERTEX\n8\n0\n10\n0.0\n20\n0.0\n30\n1.0\n70\n32\n" +
+            "0\nVERTEX\n8\n0\n10\n4.0\n20\n0.0\n30\n2.0\n70\n32\n" +
+            "0\nVERTEX\n8\n0\n10\n4.0\n20\n3.0\n30\n3.0\n70\n32\n" +
+            "0\nSEQEND\n8\n0\n" +
+            "0\nSPLINE\n8\n0\n70\n8\n71\n3\n10\n0.0\n20\n0.0\n30\n0.0\n10\n1.0\n20\n2.0\n30\n0.0\n10\n3.0\n20\n2.0\n30\n0.0\n10\n4.0\n20\n0.0\n30\n0.0\n" +
+            "0\n3DFACE\n8\n0\n10\n0.0\n20\n0.0\n30\n0.0\n11\n1.0\n21\n0.0\n31\n0.0\n12\n1.0\n22\n1.0\n32\n0.0\n13\n0.0\n23\n1.0\n33\n0.0\n" +
+            "0\nENDSEC\n0\nEOF\n";
+
+        string WriteSample()
+        {
+            string file = Path.Combine(mFolder, "sample.dxf");
+            File.WriteAllText(file, SampleDxf);
+            return file;
+        }
+
+        static T Find<T>(vdDocument doc) where T : vdFigure
+        {
+            for (int i = 0; i < doc.Model.Entities.Count; i++)
+                if (doc.Model.Entities[i] is T) return (T)doc.Model.Entities[i];
+            return null;
+        }
+
+        static void AssertSampleFigures(vdDocument doc)
+        {
+            vdLine line = Find<vdLine>(doc);
+            Assert.NotNull(line);
+            Assert.Equal(1.0, line.StartPoint.x, 6);
+            Assert.Equal(11.0, line.EndPoint.x, 6);
+            vdCircle circle = Find<vdCircle>(doc);
+            Assert.NotNull(circle);
+            Assert.Equal(2.5, circle.Radius, 6);
+            Assert.NotNull(Find<vd3DFace>(doc));
+            int polylines = 0;
+            bool threeD = false;
+            for (int i = 0; i < doc.Model.Entities.Count; i++)
+            {
+                vdPolyline pl = doc.Model.Entities[i] as vdPolyline;
+                if (pl == null) continue;
+                polylines++;
+                if (pl.VertexList.Count == 3 && Math.Abs(pl.VertexList[2].z - 3.0) < 1e-6) threeD = true;
+            }
+            Assert.Equal(2, polylines);   // the POLYLINE and the SPLINE
+            Assert.True(threeD, "the 3D POLYLINE keeps its vertex heights");
+        }
+
+        [Fact]
+        public void DxfOpensThroughTheReaderAsTheVbPartsCallIt()
+        {
+            vdDocument doc = NewDocument();
+            doc.ClearAll();
+            Assert.True(new talveRia.vdDXFopen().LoadDXF(doc, WriteSample()));
+            AssertSampleFigures(doc);
+        }
+
+        [Fact]
+        public void DxfOpensThroughTheDocument()
+        {
+            vdDocument doc = NewDocument();
+            Assert.True(doc.Open(WriteSample()));
+            AssertSampleFigures(doc);
+        }
+
+        [Fact]
+        public void DxfSavedByTheWriterReadsBackTheSameFigures()
+        {
+            vdDocument doc = NewDocument();
+            doc.ClearAll();
+            Assert.True(new talveRia.vdDXFopen().LoadDXF(doc, WriteSample()));
+            string saved = Path.Combine(mFolder, "saved.dxf");
+            Assert.True(new talveRia.vdDXFSAVE().SaveDXF(doc, saved));
+
+            vdDocument back = NewDocument();
+            Assert.True(back.Open(saved));
+            AssertSampleFigures(back);
+        }
+
+        [Fact]
+        public void DwgWithoutTheNativeConverterFailsAndDxfStillSaves()
+        {
+            vdDocument doc = NewDocument();
+            doc.Model.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(10, 0, 0)));
+            string dwg = Path.Combine(mFolder, "plan.dwg");
+            Assert.False(vdxFcnv.ConversionUtilities.SaveDwg(doc, dwg));
+            Assert.False(File.Exists(dwg));
+            // The fallback the VB parts take: the same drawing as DXF.
+            string dxf = Path.ChangeExtension(dwg, ".dxf");
+            Assert.True(new talveRia.vdDXFSAVE().SaveDXF(doc, dxf));
+            vdDocument back = NewDocument();
+            Assert.True(back.Open(dxf));
+            Assert.NotNull(Find<vdLine>(back));
+        }
+
+        [Theory]
+        [InlineData(".svg", "<svg")]
+        [InlineData(".hpg", "PD")]
+        public void ExportHoldsTheFigures(string extension, string marker)
+        {
+            vdDocument doc = NewDocument();
+            doc.Model.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(100, 50, 0)));
+            doc.ZoomExtents();
+            string file = Path.Combine(mFolder, "export" + extension);
+            Assert.True(doc.SaveAs(file));
+            string text = File.ReadAllText(file);
+            Assert.Contains(marker, text);
+        }
+
+        [Fact]
+        public void VdfStreamWrittenByOpenVdfReadsBack()
+        {
+            vdDocument doc = NewDocument();
+            doc.Model.Entities.AddItem(new vdCircle(doc, new gPoint(3, 4, 0), 7.5));
+            string file = Path.Combine(mFolder, "drawing.vdf");
+            Assert.True(doc.SaveAs(file));
+
+            vdDocument back = NewDocument();
+            Assert.True(back.Open(file));
+            vdCircle circle = Find<vdCircle>(back);
+            Assert.NotNull(circle);
+            Assert.Equal(7.5, circle.Radius, 6);
+            Assert.Equal(4.0, circle.Center.y, 6);
+        }
+    }
+}
