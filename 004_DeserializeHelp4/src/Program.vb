@@ -20,7 +20,6 @@ Module Program
             End If
         Catch ex As Exception
             _result = ex.Message & If(ex.InnerException IsNot Nothing, " ==> Inner: " & ex.InnerException.Message, "")
-            Throw
         End Try
         Console.WriteLine(_result)
     End Sub
@@ -28,7 +27,7 @@ Module Program
     Public Function Load(_file As String, _sfile As String) As Boolean
         Dim _custsybmbols As New List(Of String)
         Dim _result As Boolean = True
-        ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOMCommon.load_data.load_methods()
+        ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOM.load_data.load_methods()
         ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOMCommon.Electrical2OMeditionFunctions.methods
         Dim fs As FileStream = Nothing
         Dim formatter As New BinaryFormatter
@@ -135,7 +134,7 @@ Module Program
 
     Public Function LoadTemplate(_file As String) As Boolean
         Dim _result As Boolean = True
-        ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOMCommon.load_data.load_methods()
+        ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOM.load_data.load_methods()
         ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOMCommon.Electrical2OMeditionFunctions.methods
 
         ElectricalOMCommon.GlobalData.SetActiveDoc4()

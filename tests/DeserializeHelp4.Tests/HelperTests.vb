@@ -1,0 +1,114 @@
+Imports System.IO
+Imports System.Runtime.Serialization.Formatters.Binary
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>
+''' Runs the repair helper as the program does: Functions.Deserialize4 (a project file) and
+''' Functions.DeserializeTemplate4 (a template) start Helpers\DeserializeHelp4.exe and return what
+''' it prints. The files are written as the program writes them.
+''' </summary>
+Public Class HelperTests
+
+    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "DeserializeHelp4.Tests", Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(_dir)
+    End Sub
+
+    ' DeserializeTemplate4 finds the helper from the working folder: the program's own folder.
+    Private Shared Function InProgramFolder(job As Func(Of String)) As String
+        Dim saved = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Path.GetDirectoryName(GetType(HelperTests).Assembly.Location)
+        Try
+            Return job()
+        Finally
+            Environment.CurrentDirectory = saved
+        End Try
+    End Function
+
+    ' As TemplatesControl.SaveTemplate writes a board template.
+    Private Shared Sub SaveTemplate(board As db, file As String)
+        Dim root As New PelmeRa.RootContainer
+        root._begin_serialization()
+        Using stream = IO.File.Create(file)
+            db._serialize_copied_couplings = True
+            Try
+                Call New BinaryFormatter().Serialize(stream, board)
+            Finally
+                db._serialize_copied_couplings = False
+            End Try
+        End Using
+        root._finish_serialization()
+    End Sub
+
+    ' As main.SaveProjectToStream writes the schematic root of a project window.
+    Private Shared Sub SaveProject(root As PelmeRa.RootContainer, file As String)
+        root._begin_serialization()
+        Try
+            Using stream = IO.File.Create(file)
+                Call New BinaryFormatter().Serialize(stream, root)
+            End Using
+        Finally
+            root._finish_serialization()
+        End Try
+    End Sub
+
+    ' As TemplatesControl and main read them back.
+    Private Shared Function Read(file As String) As Object
+        Dim root As New PelmeRa.RootContainer
+        root._begin_deserialization()
+        Try
+            Using stream = IO.File.OpenRead(file)
+                Return New BinaryFormatter().Deserialize(stream)
+            End Using
+        Finally
+            root._finish_deserialization_internal()
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub Template_IsReadAndWrittenBackInPlace()
+        Dim file = Path.Combine(_dir, "board.eom_template")
+        Dim board As New db With {.Text = "DB-T1", .IPRating = "IP 65"}
+        SaveTemplate(board, file)
+
+        Assert.Equal("success", InProgramFolder(Function() Functions.DeserializeTemplate4(file)))
+
+        Dim back = Assert.IsType(Of db)(Read(file))
+        Assert.Equal("DB-T1", back.Text)
+        Assert.Equal("IP 65", back.IPRating)
+    End Sub
+
+    <Fact>
+    Public Sub Project_IsCopiedAndARepairedCopyWritten()
+        Dim file = Path.Combine(_dir, "project.eom")
+        Using control As New PelmeRa.SchematicsControl
+            SaveProject(control._ptr_root, file)
+        End Using
+
+        Assert.Equal("success", Functions.Deserialize4(file, ""))
+
+        Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(file & ".tmp"))
+        Assert.IsType(Of PelmeRa.RootContainer)(Read(file & "fix"))
+    End Sub
+
+    ' A damaged file: the helper prints why instead of "success", writes no repaired copy and
+    ' leaves a template as it was.
+    <Fact>
+    Public Sub DamagedFile_IsReportedAndNothingIsWritten()
+        Dim file = Path.Combine(_dir, "damaged.eom")
+        Dim bytes = New Byte(255) {}
+        Call New Random(7).NextBytes(bytes)
+        IO.File.WriteAllBytes(file, bytes)
+
+        Dim result = Functions.Deserialize4(file, "")
+        Assert.NotEqual("success", result)
+        Assert.NotEqual("", result)
+        Assert.False(IO.File.Exists(file & "fix"))
+
+        Assert.NotEqual("success", InProgramFolder(Function() Functions.DeserializeTemplate4(file)))
+        Assert.Equal(bytes, IO.File.ReadAllBytes(file))
+    End Sub
+
+End Class
