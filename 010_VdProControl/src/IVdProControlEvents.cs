@@ -2,7 +2,7 @@ using System;
 using System.Windows.Forms;
 using System.Runtime.InteropServices;
 using IxveVo;
-using vdFramedControl;
+using vdControls;
 
 namespace VdProControl
 {
@@ -135,7 +135,7 @@ namespace VdProControl
 		    /// <param name="OsnapType">One of the vdConstants.VdConstOsnap</param>
 		    /// <param name="Cancel">Set this property to true to indicate that the drawing is done by you</param>
 		    [DispId(5097)] //'0x000013E9
-		    void DrawOsnap(vdRender Render, VdConstOsnap OsnapType, ref short Cancel);
+		    void DrawOsnap(vdRender Render, Int32 OsnapType, ref short Cancel);
 		    /// <summary>
 		    /// Draws over all
 		    /// </summary>
@@ -320,13 +320,13 @@ namespace VdProControl
 		    /// is read-only.
 		    /// </summary>
 		    [DispId(4045)] //'0x00000FCD
-		    void VDDragDropEx(vdDataObject DataObject, double Xpos, double Ypos, double ZPos, VdDropEffect DropEffect, ref short Cancel);
+		    void VDDragDropEx(vdDataObject DataObject, double Xpos, double Ypos, double ZPos, Int32 DropEffect, ref short Cancel);
 		    /// <summary>
 		    /// The drop effect is passed by reference on enter and over, so the host decides
 		    /// whether a drop is allowed.
 		    /// </summary>
 		    [DispId(4043)] //'0x00000FCB
-		    void VDDragEnterEx(vdDataObject DataObject, double Xpos, double Ypos, double ZPos, ref VdDropEffect DropEffect, ref short Cancel);
+		    void VDDragEnterEx(vdDataObject DataObject, double Xpos, double Ypos, double ZPos, ref Int32 DropEffect, ref short Cancel);
 		    /// <summary>
 		    /// Carries no position and has no cancel flag, because the drag has already left the
 		    /// control.
@@ -337,7 +337,7 @@ namespace VdProControl
 		    /// Fired repeatedly while dragging over the control. Keep the handler light.
 		    /// </summary>
 		    [DispId(4044)] //'0x00000FCC
-		    void VDDragOverEx(vdDataObject DataObject, double Xpos, double Ypos, double ZPos, ref VdDropEffect DropEffect, ref short Cancel);
+		    void VDDragOverEx(vdDataObject DataObject, double Xpos, double Ypos, double ZPos, ref Int32 DropEffect, ref short Cancel);
 		    #endregion
             /// <summary>
             /// Called when the corresponding property in property Grid changed

@@ -7,7 +7,6 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Geometry;
 using MiviTro.Professional.Constants;
 using MiviTro.Render;
-using MiviTro.Professional.Vector.Primitives;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.Utilities;
 using MiviTro.Serialize;

@@ -3,6 +3,7 @@ using System.Runtime.InteropServices;
 using System.Collections;
 using Microsoft.Win32;
 using MiviTro.Professional.vdPrimaries;
+using MiviTro.Professional.vdObjects;
 
 namespace IxreNia
 {

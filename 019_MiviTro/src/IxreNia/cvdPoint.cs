@@ -3,8 +3,6 @@ using System.Runtime.InteropServices;
 using MiviTro.Geometry;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.Exceptions;
-using MiviTro.Professional.ExceptionsHelper;
-using MiviTro.Professional.PrimaryObjects;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 

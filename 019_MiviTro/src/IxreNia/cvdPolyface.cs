@@ -3,12 +3,9 @@ using System.Runtime.InteropServices;
 using MiviTro.Geometry;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.Exceptions;
-using MiviTro.Professional.ExceptionsHelper;
-using MiviTro.Professional.PrimaryObjects;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
-using MiviTro.Professional.vdUtilities;
 using MiviTro.Serialize;
 
 

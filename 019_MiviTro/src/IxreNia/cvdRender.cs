@@ -1,9 +1,9 @@
 using System;
 using IxveVo;
 using MiviTro.Professional.vdObjects;
-using STDOLE;
-using MiviTro.Professional.TrustedApps;
-using IxveVo.Utilities;
+using IxreNia.STDOLE;
+using vdDocument = MiviTro.Professional.vdObjects.vdDocument;
+using vdColor = IxveVo.vdColor;
 using MiviTro.Geometry;
 using System.Drawing;
 

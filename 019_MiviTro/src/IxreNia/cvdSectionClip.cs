@@ -1,6 +1,5 @@
 using IxveVo;
 using MiviTro.Professional.vdObjects;
-using IxveVo.Utilities;
 using MiviTro.Geometry;
 
 namespace IxreNia

@@ -2,13 +2,11 @@ using System;
 using System.Collections.Generic;
 using System.Runtime.InteropServices;
 using MiviTro.Geometry;
-using MiviTro.Professional.vdBaseDefClasses;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.Exceptions;
-using MiviTro.Professional.vdActions;
 
 namespace IxreNia
 {
@@ -423,7 +421,7 @@ namespace IxreNia
         {
             // The box covers all figures in the selection, deleted or not, and is returned as a
             // COM variant.
-            gBox box = Wrapper.GetBoundingBox();
+            Box box = Wrapper.GetBoundingBox();
             return Variants.Box2variant(box);
         }
 

@@ -12,7 +12,6 @@ using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Render;
-using MiviTro.Professional.ControlObjects;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.CommandActions;
 using MiviTro.Professional.Dialogs;
@@ -20,6 +19,8 @@ using System.Drawing;
 
 using IxreNia.STDOLE;
 using IxveVo;
+using vdLineType = MiviTro.Professional.vdPrimaries.vdLineType;
+using vdEntities = MiviTro.Professional.vdCollections.vdEntities;
 
 namespace IxreNia
 {
@@ -788,7 +789,7 @@ namespace IxreNia
         {
             if (Document == null)
                 return defaultValue;
-            FenberelDialogs dlg = new FenberelDialogs(Document, Document.ActiveActionControl);
+            VdrawDialogs dlg = new VdrawDialogs(Document, Document.ActiveActionControl);
             return (IxveVo.VdConstLineWeight)dlg.GetLineWeightDlg((MiviTro.Professional.Constants.VdConstLineWeight)defaultValue);
 
         }// GetLineWeightDlg
@@ -798,7 +799,7 @@ namespace IxreNia
         {
             if (Document == null)
                 return colorNo;
-            FenberelDialogs dlg = new FenberelDialogs(Document, Document.ActiveActionControl);
+            VdrawDialogs dlg = new VdrawDialogs(Document, Document.ActiveActionControl);
             cvdColor colr = new cvdColor(new MiviTro.Professional.vdObjects.vdColor());
             colr.Wrapper.Palette = Document.Palette;
             colr.ColorIndex = colorNo;
@@ -819,7 +820,7 @@ namespace IxreNia
         {
             if (Document == null)
                 return null;
-            FenberelDialogs dlg = new FenberelDialogs(Document, Document.ActiveActionControl);
+            VdrawDialogs dlg = new VdrawDialogs(Document, Document.ActiveActionControl);
             cvdColor colr = (cvdColor)incolor;
             return new cvdColor(dlg.GetColorDlg(colr.Wrapper));
         }
@@ -828,7 +829,7 @@ namespace IxreNia
         {
             if (Document == null)
                 return defaultValue;
-            FenberelDialogs dlg = new FenberelDialogs(Document, Document.ActiveActionControl);
+            VdrawDialogs dlg = new VdrawDialogs(Document, Document.ActiveActionControl);
             // The id is turned into a line type for the dialog, and the chosen type is turned back
             // into an id.
             vdLineType alintype = OpenVDF.StreamReader.ConvertFromVDF(defaultValue, Document.LineTypes);
@@ -839,7 +840,7 @@ namespace IxreNia
         {
             if (Document == null)
                 return defaultValue;
-            FenberelDialogs dlg = new FenberelDialogs(Document, Document.ActiveActionControl);
+            VdrawDialogs dlg = new VdrawDialogs(Document, Document.ActiveActionControl);
             // The name is looked up through the wrapper document; an unknown name opens the dialog
             // with no preselection.
             cvdHatchPattern pattern = ((IxveVo.vdDocument)new cvdDocument(Document)).HatchPatterns.FindName(defaultValue) as cvdHatchPattern;
@@ -859,7 +860,7 @@ namespace IxreNia
         {
             if (Document == null)
                 return;
-            FenberelDialogs dlg = new FenberelDialogs(Document, Document.ActiveActionControl);
+            VdrawDialogs dlg = new VdrawDialogs(Document, Document.ActiveActionControl);
             dlg.GetOsnapDialog();
         }
 
@@ -867,7 +868,7 @@ namespace IxreNia
         {
             if (Document == null)
                 return;
-            FenberelDialogs dlg = new FenberelDialogs(Document, Document.ActiveActionControl);
+            VdrawDialogs dlg = new VdrawDialogs(Document, Document.ActiveActionControl);
             dlg.GetMultiViewDialog();
         }
 

@@ -56,12 +56,12 @@ namespace IxreNia
 		{
 			get
 			{
-				return MiviTro.Professional.vdObjects.Variants.GPoint2Variant(Wrapper);
+				return IxreNia.Variants.GPoint2Variant(Wrapper);
 			}
 
 			set
 			{
-				Wrapper.CopyFrom(MiviTro.Professional.vdObjects.Variants.Variant2GPoint(value));
+				Wrapper.CopyFrom(IxreNia.Variants.Variant2GPoint(value));
 			}
 		}
 

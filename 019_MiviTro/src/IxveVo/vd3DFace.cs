@@ -1,6 +1,5 @@
 using System;
 using System.Runtime.InteropServices;
-using vdFigures;
 namespace IxveVo {
     /// <summary>
     /// COM clients bind to this interface by its Guid and DispIds, so changing either, or removing

@@ -2,20 +2,16 @@ using System;
 using MiviTro.Actions;
 using MiviTro.Serialize;
 using MiviTro.Geometry;
-using MiviTro.Serialize.Actions;
 using MiviTro.Render;
 using System.Runtime.InteropServices;
 using System.Windows.Forms;
 using MiviTro.Generics;
-using MiviTro.Professional.ActionCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.Utilities;
-using MiviTro.Errors;
 using MiviTro.Professional.vdFigures;
-using MiviTro.Professional.PrimaryObjects;
 
 namespace IxveVo
 {

@@ -1,4 +1,3 @@
-using AxFenbeRel;
 using System;
 using System.Drawing;
 using System.Runtime.InteropServices;

@@ -18,7 +18,11 @@ using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using vdScrollableControl;
-using MiviTro.Render.grTextStyle;
+using static MiviTro.Render.grTextStyle;
+using STDOLE = IxreNia.STDOLE;
+using AddItemEventHandler = MiviTro.Professional.Control.AddItemEventHandler;
+using AfterAddItemEventHandler = MiviTro.Professional.Control.AfterAddItemEventHandler;
+using ProgressEventHandler = MiviTro.Professional.Control.ProgressEventHandler;
 using vdControls;
 using MiviTro.Professional.Constants;
 
@@ -330,7 +334,7 @@ namespace VdProControl
             this.vdFramedControl.BaseControl.LoadUnknownFileName += new LoadUnknownFileNameEventHandler(vDBaseControl_LoadUnknownFileName);
             this.vdFramedControl.BaseControl.AfterNewDocument += new AfterNewDocumentEventHandler(vDBaseControl_AfterNewDocument);
             this.vdFramedControl.BaseControl.Progress += new ProgressEventHandler(vDBaseControl_Progress);
-            this.vdFramedControl.ChangeCoord += new vdControls.ChangeCoordEventHandler(vdFramedControl_ChangeCoord);
+            this.vdFramedControl.ChangeCoord += new vdControls.vdFramedControl.ChangeCoordEventHandler(vdFramedControl_ChangeCoord);
             this.vdFramedControl.BaseControl.vdDragEnter += new DragEnterEventHandler(vDBaseControl_DragEnter);
             this.vdFramedControl.BaseControl.FilterFigure += new FilterFigureEventHandler(vDBaseControl_FilterFigure);
             this.vdFramedControl.BaseControl.vdMouseEnter += new MouseEnterEventHandler(vDBaseControl_MouseEnter);
@@ -452,7 +456,7 @@ namespace VdProControl
             vdFramedControl.BaseControl.LoadUnknownFileName -= new LoadUnknownFileNameEventHandler(vDBaseControl_LoadUnknownFileName);
             vdFramedControl.BaseControl.AfterNewDocument -= new AfterNewDocumentEventHandler(vDBaseControl_AfterNewDocument);
             vdFramedControl.BaseControl.Progress -= new ProgressEventHandler(vDBaseControl_Progress);
-            vdFramedControl.ChangeCoord -= new vdControls.ChangeCoordEventHandler(vdFramedControl_ChangeCoord);
+            vdFramedControl.ChangeCoord -= new vdControls.vdFramedControl.ChangeCoordEventHandler(vdFramedControl_ChangeCoord);
             vdFramedControl.BaseControl.vdDragEnter -= new DragEnterEventHandler(vDBaseControl_DragEnter);
             vdFramedControl.BaseControl.FilterFigure -= new FilterFigureEventHandler(vDBaseControl_FilterFigure);
             vdFramedControl.BaseControl.vdMouseEnter -= new MouseEnterEventHandler(vDBaseControl_MouseEnter);

@@ -21,9 +21,8 @@ using MiviTro.Professional.Components;
 using MiviTro.Professional.Utilities;
 using MiviTro.Professional.Constants;
 using RenderProperties = MiviTro.Render.PrimitivesExport.RenderProperties;
-using RenderFormats.PrimitiveRender3d;
+using static RenderFormats.PrimitiveRender3d;
 using MiviTro.Professional.Exceptions;
-using MiviTro.Professional.MemoryManagement;
 
 namespace vdRay
 {
