@@ -868,6 +868,18 @@ Partial Public Module ASNZS_Functions
         Return 5.0
     End Function
 
+    ' Table 5.1 size of the protective earthing conductor for an active conductor size: the row
+    ' of the smallest tabled size not below it (the last row above the table), in the aluminium
+    ' column for aluminium actives where the table gives one.
+    Public Function getASNZSEarthingConductorSize(activeSize As Double, aluminiumActive As Boolean) As Double
+        Dim row As Double() = _Table5_1.Last().Value
+        For Each kv In _Table5_1
+            If kv.Key >= activeSize Then row = kv.Value : Exit For
+        Next
+        If aluminiumActive AndAlso Not Double.IsNaN(row(1)) Then Return row(1)
+        Return row(0)
+    End Function
+
     ' Table 5.1 size of the main earthing conductor, not less than 4 mm² and
     ' not more than 120 mm².
     Public Function getASNZSMainEarthingConductorSize(consumerMainsSize As Double, aluminiumActive As Boolean) As Double

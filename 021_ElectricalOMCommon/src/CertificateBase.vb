@@ -18,6 +18,7 @@ Imports ElectricalOMCommon.CertificateBase
         Draft
         UnderReview
         Completed
+        Quote
     End Enum
     Private _FireAlarmStandard As EnumFireAlarmStandard
     ''' <summary>
@@ -76,6 +77,7 @@ Imports ElectricalOMCommon.CertificateBase
         EmergencyLighting
         SolarPVCertificate
         BS7909
+        MeasuredWattage
     End Enum
     Public Enum EarthingArrangement
         TNS
@@ -118,6 +120,8 @@ Imports ElectricalOMCommon.CertificateBase
             Return "Under review"
         ElseIf s = CertificateStatus.Completed Then
             Return "Completed"
+        ElseIf s = CertificateStatus.Quote Then
+            Return "Quote"
         Else
             Return "Unknown"
         End If
@@ -198,6 +202,69 @@ Imports ElectricalOMCommon.CertificateBase
         BS7909_G3
         BS7909_6kVA
         EmergencyLightingExisting
+        ' Categories the UK forms name that have no member above, appended so stored numbers keep
+        ' their meaning.
+        BEDROOM
+        Category_2
+        Category_3
+        CompactDomesticOccupiedOrEmptyAtTheTimeCertificate
+        DB
+        DESIGN_BUILD_Domestic
+        DPC_AC_Distribution
+        EICR_2022_Minor
+        EICR_2024_Minor
+        EICR_2026_Minor
+        EICR_Domestic_314
+        EICR_Domestic_Combined_314
+        EICR_Live_2022
+        EICR_Minor
+        EICR_Shock_2022
+        EIC_2022_Minor
+        EIC_2024_Minor
+        EIC_2026_Minor
+        EIC_BS7671_5_1_X
+        EIC_BS7671_5_1_X_With_Mobile
+        EIC_Domestic_314
+        EIC_Domestic_Combined_314
+        EIC_Domestic_Minor
+        EIC_Minor
+        EIC_Minor_Works
+        EIC_Minor_Works_With_Mobile
+        EMERGENCYLIGHTING
+        ElectricalInstallationCertificate2023
+        ElectricalInstallationCertificateAmd2023
+        ElectricalInstallationConditionReport2023
+        ElectricalInstallationConditionReportAmd2023
+        FIREALARM
+        IEC_60335_1_AUG_2012
+        IEC_60335_AUG_2006
+        InitialVerification22
+        InitialVerification22Amd2
+        MinorWorksCertificate2023
+        Minor_Work_Domestic
+        MultipleInstallationCertificateDifferentCircuitDetails
+        MultipleInstallationCertificateSameCircuitDetails
+        Part_P_Solar_PV_Grid_Connected_System
+        Part_P_Solar_PV_Standalone_System
+        RecordChanged22
+        RecordChanged22Amd2
+        Standard
+        UsePhase
+        eEICR_DB
+        eEICR_Domestic
+        eEICR_Domestic_DB
+        eEIC_ChargingStation_Domestic
+        eEIC_ChargingStation_NonDomestic
+        eEIC_Domestic
+        eEIC_PV_DB
+        eEIC_PV_Sub
+        eEIC_Sub_Deisolation
+        eEIC_Sub_NewConnection
+        eEIRC_Islands_Sub
+        eEIRC_Sub
+        eSWIR_Domestic_DB
+        eSWIR_NonDomestic_DB
+        eicr_26_1
         Other = 9999
     End Enum
     ''' <summary>

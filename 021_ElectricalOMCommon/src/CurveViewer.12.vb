@@ -80,7 +80,7 @@ Partial Public Class CurveViewer
                         End If
                     End If
                 Else
-                    ShowSettingLabel(ci, e)
+                    SetSettingLabel(ci, True, e)
                     MarksChanged()
                     ActiveDoc.Redraw(True)
                 End If
@@ -117,7 +117,9 @@ Partial Public Class CurveViewer
             Dim gg = IsGlobalLabel(preLabel)
             Dim iGlobal = New ToolStripMenuItem(MarkGlobalText()) With {.Checked = gg}
             AddHandler iGlobal.Click, Sub(m As Object, a As EventArgs)
-                                          SetGlobalLabel(preLabel, Not gg)
+                                          SetLabelGlobal(preLabel, Not gg)
+                                          MarksChanged()
+                                          ActiveDoc.Redraw(True)
                                       End Sub
             strip.Items.Add(New ToolStripSeparator)
             strip.Items.Add(iGlobal)

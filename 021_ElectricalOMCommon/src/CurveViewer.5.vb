@@ -380,9 +380,39 @@ Partial Public Class CurveViewer
         Dim x As Double = min.Origin.x
         Dim shapes As New List(Of vdFigure)
 
-        Dim YLTo As Action(Of Double, Double) = AddressOf YLToImp
-        Dim YLToName As Action(Of String) = AddressOf YLToNameImp
-        Dim YLToCallOutName As Func(Of String, Double, Double, Box) = AddressOf YLToCallOutNameImp
+        ' A path segment from y1 down to y2 at the path's x.
+        Dim YLTo As Action(Of Double, Double) =
+            Sub(y1 As Double, y2 As Double)
+                Dim l As New vdLine(ActiveDoc, New gPoint(x, y1), New gPoint(x, y2))
+                l.PenColor.SystemColor = Color.Black
+                shapes.Add(l)
+            End Sub
+        ' The name of a path step, beside the segment just drawn above yl.
+        Dim YLToName As Action(Of String) =
+            Sub(name As String)
+                Dim t As New vdText(ActiveDoc, name, New gPoint(x + 1, yl + 1.5 - DeltaTHead / 2), DeltaTHead)
+                t.PenColor.SystemColor = Color.Black
+                shapes.Add(t)
+            End Sub
+        ' A symbol block hung at yl (after a gap of offset), size h; its extents, or Nothing
+        ' when the block is not in the document.
+        Dim YLToCallOutName As Func(Of String, Double, Double, Box) =
+            Function(blockName As String, h As Double, offset As Double) As Box
+                Dim b = ActiveDoc.Blocks.FindName(blockName)
+                If b Is Nothing Then Return Nothing
+                If offset > 0 Then
+                    YLTo(yl, yl - offset)
+                    yl -= offset
+                End If
+                Dim ins As New vdInsert(ActiveDoc, b, New gPoint(x, yl), 0, h, h, 1)
+                ins.Update()
+                Dim bb = ins.BoundingBox
+                If bb Is Nothing OrElse bb.IsEmpty Then Return Nothing
+                ins.InsertionPoint.y -= bb.Max.y - yl
+                ins.Update()
+                shapes.Add(ins)
+                Return ins.BoundingBox
+            End Function
 
         For Each tn In selectedPathElement
             ' Busbar trunking sections get neither a segment nor a name.
@@ -427,7 +457,8 @@ Partial Public Class CurveViewer
             End If
         End If
 
-        Dim YLToFunc As Func(Of Double, Double) = AddressOf YLToFuncImp
+        ' The baseline that centres one line of text on y.
+        Dim YLToFunc As Func(Of Double, Double) = Function(y As Double) y - DeltaTHead / 2
 
         If TypeOf SelectedCircuit Is db Then
             YLTo(yl, yl - 5)

@@ -381,8 +381,8 @@ Partial Public Class CurveViewer
     ''' label and curve it belongs to, for hit-testing and dragging.
     ''' </summary>
     Private _label_areas _
-        As New List(Of (Area As Box, A As gPoint, B As gPoint,
-                        Info As SelectivitySettingLabel, Device As CurveInstance))
+        As New List(Of (rect As Box, anchor As gPoint, tip As gPoint,
+                        label As SelectivitySettingLabel, device As CurveInstance))
     Private _label_drag_device As CurveInstance
     Private _label_drag_offset As gPoint
     Private _label_hover As SelectivitySettingLabel

@@ -167,7 +167,7 @@ Partial Public Class CurveViewer
     End Sub
     Private Shared Sub SetStudyTextsToFrameBlock(b As MiviTro.Professional.vdPrimaries.vdBlock, study As SelectivityStudy, isCustom As Boolean)
         For Each f As MiviTro.Professional.vdPrimaries.vdFigure In b.Entities
-            Dim nx = f.XProperties.FindName(NameOf(TextLabels.Name))    'find label
+            Dim nx = f.XProperties.FindName("Name")    'find label
             ' Figures are matched by their "Name" XProperty. A blank study value leaves the
             ' template text unchanged.
             If nx Is Nothing OrElse nx.PropValue Is Nothing Then Continue For

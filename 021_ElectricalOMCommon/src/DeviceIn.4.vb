@@ -21,7 +21,7 @@ Partial Public Class DeviceIn
         Dim ir As Double = 1.0
         Dim ef As Double = 1.0
         Dim factor As Double = 1.0
-        Dim MinMax As MinMaxToleranceValues = Nothing
+        Dim MinMax As RelayToleranceSpec = Nothing
         Dim rrating As Double = 0
         If min AndAlso GlobalData.ExcludeTolerance Then Return Nothing
         For Each c In settings
@@ -125,9 +125,34 @@ Partial Public Class DeviceIn
                 InOrder(relayMinOperateTime, newOrder)
             End If
         End If
-        Dim relayTimeM As New Func(Of Integer, Double, Double)(AddressOf RelayCurveTime)
-        Dim relayTimeMReverse As New Func(Of Integer, Double, Double)(AddressOf RelayCurveTimeSolveCurrent)
-        Dim relayTimeMLog As New Func(Of Integer, Double, Double)(AddressOf RelayCurveTimeLogSolveCurrent)
+        ' Time of stage k at an absolute current, with the same clamps as the points below.
+        Dim stageTime As Func(Of Integer, Double, Double) =
+            Function(k As Integer, cur As Double) As Double
+                Dim m = cur / relays(k)
+                If relayCurveStarts(k) > 1 AndAlso m < relayCurveStarts(k) Then m = relayCurveStarts(k)
+                If relaySatMultiples(k) > 0 AndAlso m > relaySatMultiples(k) Then m = relaySatMultiples(k)
+                Dim t = If(relayGeneralCurve(k), Me.RelayCurveTime(m, relaySetting(k)), getTimeForRelay(m, settings, False, relayBaseCurveTypes(k), relayTMS(k)))
+                If relayMinOperateTime(k) > 0 AndAlso t < relayMinOperateTime(k) Then t = relayMinOperateTime(k)
+                Return Math.Max(LawInstant, Math.Min(LawTop, t))
+            End Function
+        ' The lowest current at which stage k has come down to time t (halving on a log scale).
+        Dim stageSolveCurrent As Func(Of Integer, Double, Double) =
+            Function(k As Integer, t As Double) As Double
+                Dim lo = relays(k), hi = Math.Max(1000000, relays(k) * 10000)
+                If stageTime(k, lo) <= t Then Return lo
+                If stageTime(k, hi) > t Then Return hi
+                For z = 1 To 60
+                    Dim mid = Math.Sqrt(lo * hi)
+                    If stageTime(k, mid) <= t Then hi = mid Else lo = mid
+                Next
+                Return hi
+            End Function
+        ' Log of the time of stage k at an absolute current, for comparing stages.
+        Dim stageLogTime As Func(Of Integer, Double, Double) =
+            Function(k As Integer, cur As Double) Math.Log10(stageTime(k, cur))
+        Dim relayTimeM As Func(Of Integer, Double, Double) = stageTime
+        Dim relayTimeMReverse As Func(Of Integer, Double, Double) = stageSolveCurrent
+        Dim relayTimeMLog As Func(Of Integer, Double, Double) = stageLogTime
         Dim referencedCurves As New Dictionary(Of CurvePoint, Integer)
         Dim currents_template As New List(Of Double)
         ' The template holds current multiples of the pickup. count is an Integer, and /= 2 rounds
@@ -179,7 +204,9 @@ Partial Public Class DeviceIn
             End If
             steps.Add(current_points)
         Next
-        Dim time_stepsX As Func(Of Integer, List(Of Double)) = AddressOf getTimeStepsX
+        ' The template's multiples of stage k's pickup together with the stage's own break points.
+        Dim time_stepsX As Func(Of Integer, List(Of Double)) =
+            Function(k As Integer) currents_template.Concat(steps(k).Select(Function(x) x / relays(k))).Distinct().OrderBy(Function(x) x).ToList()
         For i = 1 To relays.Count
             Dim isFirst As Boolean = True
             Dim pointsCurve As New List(Of CurvePoint)
@@ -291,7 +318,10 @@ Partial Public Class DeviceIn
             ' An earlier stage's saturation corner is added only where the segment crossing it
             ' already belongs to that stage.
             If relaysInOrder AndAlso i > 1 Then
-                Dim cCurve As Func(Of CurvePoint, Integer) = AddressOf GetCurve
+                ' The stage a point of this stage's curve comes from.
+                Dim stage = i - 1
+                Dim cCurve As Func(Of CurvePoint, Integer) =
+                    Function(p As CurvePoint) If(referencedCurves.ContainsKey(p), referencedCurves(p), stage)
                 For j = 0 To i - 2
                     If relaySatMultiples(j) <= 0 Then Continue For
                     Dim rX = relaySatMultiples(j) * relays(j)

@@ -2,6 +2,121 @@ Partial Public Class DeviceIn
 
 #Region "S2 germic"
 
+    ' Time of the curve given by the points at current x, interpolated on log-log axes; the first
+    ' point's time before the curve, the last point's after it.
+    Private Shared Function _curve_time_at(ByVal amperes As List(Of Double), ByVal times As List(Of Double), ByVal x As Double) As Double
+        If amperes.Count = 0 Then Return LawTop
+        If x <= amperes(0) Then Return times(0)
+        For i As Integer = 1 To amperes.Count - 1
+            If amperes(i) >= x Then
+                If amperes(i) <= amperes(i - 1) Then Return times(i)
+                Dim f As Double = (Math.Log10(x) - Math.Log10(amperes(i - 1))) / (Math.Log10(amperes(i)) - Math.Log10(amperes(i - 1)))
+                Return 10 ^ (Math.Log10(times(i - 1)) + f * (Math.Log10(times(i)) - Math.Log10(times(i - 1))))
+            End If
+        Next
+        Return times(times.Count - 1)
+    End Function
+
+    ''' <summary>
+    ''' Applies to a trip curve (currents amperes, times times) the LT law of the setting and the
+    ''' second short-time stage (S2), and returns the number of points the LT law put in.
+    ''' LT law: between the law's pick-up ltIr and the end of the long-time part (the short-time
+    ''' pick-up, else the instantaneous one, else the curve's last current) the points are
+    ''' replaced by the law t = LTLawTime(law, ltTime × ltTol, ltRefMult, I / ltIr).
+    ''' S2: from the pick-up s2Pickup × IN0 × s2CurrentTol the curve takes the stage's time
+    ''' s2Time × s2TimeTol (at constant I²t below s2I2tCurrent when that is set) wherever that is
+    ''' faster than the curve, and keeps the curve where the curve is faster.
+    ''' </summary>
+    Private Function _apply_lt_law_and_s2(ByVal amperes As List(Of Double), ByVal times As List(Of Double), ByVal Earth As Boolean,
+                                          ByVal ltLaw As Integer, ByVal ltIr As Double, ByVal ltTime As Double, ByVal ltRefMult As Double,
+                                          ByVal Ir_IRM As Double, ByVal IN0 As Double, ByVal ltTol As Double, ByVal s2RefTime As Double,
+                                          ByVal thermalCurrent As Double, ByVal stTime As Double, ByVal s2I2tCurrent As Double,
+                                          ByVal instCurrent As Double, ByVal s2Pickup As Double, ByVal s2Time As Double,
+                                          ByVal s2CurrentTol As Double, ByVal s2TimeTol As Double, ByVal tol As Double) As Integer
+        Dim added As Integer = 0
+        If amperes Is Nothing OrElse times Is Nothing OrElse amperes.Count = 0 OrElse amperes.Count <> times.Count Then Return 0
+
+        ' LT law.
+        If ltLaw > 0 AndAlso ltIr > 0 AndAlso ltTime > 0 AndAlso ltRefMult > 0 Then
+            Dim t1 As Double = ltTime * If(ltTol > 0, ltTol, 1)
+            Dim endI As Double = If(thermalCurrent > 0, thermalCurrent, If(instCurrent > 0, instCurrent, amperes(amperes.Count - 1)))
+            If endI > ltIr Then
+                Dim f As Func(Of Double, Double) = Function(m As Double) LTLawTime(ltLaw, t1, ltRefMult, m)
+                ' The law starts where it first comes below LawTop.
+                Dim a As Double = 1.0000001
+                While _cap(f(a)) >= LawTop AndAlso a < endI / ltIr
+                    a *= 1.01
+                End While
+                Dim b As Double = endI / ltIr
+                If a < b Then
+                    Dim outA As New List(Of Double), outT As New List(Of Double)
+                    _law_sample(f, a, b, Nothing, outA, outT, If(IsTerasakiLaw(ltLaw), TerasakiChordTol, LawChordTol))
+                    ' The points from ltIr up to the end of the long-time part go, but for the
+                    ' curve's vertical start at LawTop.
+                    Dim first As Integer = amperes.FindIndex(Function(x) x >= ltIr)
+                    If first < 0 Then first = amperes.Count
+                    If first < amperes.Count AndAlso times(first) >= LawTop Then first += 1
+                    Dim last As Integer = amperes.FindLastIndex(Function(x) x < endI)
+                    If last >= first Then
+                        amperes.RemoveRange(first, last - first + 1)
+                        times.RemoveRange(first, last - first + 1)
+                    End If
+                    Dim k As Integer = first
+                    For j As Integer = 0 To outA.Count - 1
+                        amperes.Insert(k, outA(j) * ltIr)
+                        times.Insert(k, outT(j))
+                        k += 1
+                    Next
+                    added = outA.Count
+                End If
+            End If
+        End If
+
+        ' S2 stage.
+        If Not Earth AndAlso s2Pickup > 0 AndAlso s2Time > 0 AndAlso IN0 > 0 Then
+            Dim ip As Double = s2Pickup * IN0 * If(s2CurrentTol > 0, s2CurrentTol, 1)
+            Dim ts As Double = s2Time * If(s2TimeTol > 0, s2TimeTol, 1)
+            Dim s2 As Func(Of Double, Double) = Function(x As Double) If(s2I2tCurrent > 0 AndAlso x < s2I2tCurrent, ts * (s2I2tCurrent / x) ^ 2, ts)
+            If ip < amperes(amperes.Count - 1) AndAlso s2(ip) < _curve_time_at(amperes, times, ip) Then
+                Dim xs As New List(Of Double), ys As New List(Of Double)
+                Dim i As Integer = 0
+                While i < amperes.Count AndAlso amperes(i) < ip
+                    xs.Add(amperes(i)) : ys.Add(times(i))
+                    i += 1
+                End While
+                ' Vertical drop at the pick-up to the stage's time.
+                xs.Add(ip) : ys.Add(_curve_time_at(amperes, times, ip))
+                xs.Add(ip) : ys.Add(Math.Max(LawInstant, s2(ip)))
+                ' The stage holds until the curve becomes faster; its I²t part is sampled.
+                Dim x As Double = ip
+                Dim xEnd As Double = amperes(amperes.Count - 1)
+                While x < xEnd
+                    Dim nx As Double = Math.Min(xEnd, x * 1.2)
+                    If s2(nx) >= _curve_time_at(amperes, times, nx) Then
+                        ' The crossing, by halving on the log scale.
+                        Dim lo As Double = x, hi As Double = nx
+                        For z As Integer = 1 To 40
+                            Dim m As Double = Math.Sqrt(lo * hi)
+                            If s2(m) < _curve_time_at(amperes, times, m) Then lo = m Else hi = m
+                        Next
+                        x = hi
+                        xs.Add(x) : ys.Add(Math.Max(LawInstant, _curve_time_at(amperes, times, x)))
+                        Exit While
+                    End If
+                    x = nx
+                    xs.Add(x) : ys.Add(Math.Max(LawInstant, s2(x)))
+                End While
+                ' The rest of the curve beyond the crossing.
+                For j As Integer = 0 To amperes.Count - 1
+                    If amperes(j) > x Then xs.Add(amperes(j)) : ys.Add(times(j))
+                Next
+                amperes.Clear() : amperes.AddRange(xs)
+                times.Clear() : times.AddRange(ys)
+            End If
+        End If
+        Return added
+    End Function
+
 #End Region
 
 #Region "Laws"

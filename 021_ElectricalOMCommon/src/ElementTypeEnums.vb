@@ -5,6 +5,8 @@
 Public Enum enumElementType
     Copper = 0
     single_phase_mcb_load = 1
+    ''' <summary>The type of an extension board, which the schematic layout moves with its supply.</summary>
+    EXTENSIONBOARDS = 2
 End Enum
 
 ''' <summary>Connection types compared with element.type: 3 is a three-phase connection.</summary>

@@ -319,9 +319,9 @@
             If _InspectionItems.Count = 0 Then
                 Dim List As New List(Of UKFormsShares.InsepctionItemBase)
                 If IsEmergencyLighting2025 Then
-                    UKFormsShares.InitComplianceItems_EmergencyLightingInspection_2025(List, True, Me)
+                    UKFormsShares.UKFormsShares.InitComplianceItems_EmergencyLightingInspection_2025(List, True, Me)
                 Else
-                    UKFormsShares.InitComplianceItems_EmergencyLightingInspection(List, True, Me)
+                    UKFormsShares.UKFormsShares.InitComplianceItems_EmergencyLightingInspection(List, True, Me)
                 End If
 
                 ' The base template rows are turned into InspectedItem rows owned by this

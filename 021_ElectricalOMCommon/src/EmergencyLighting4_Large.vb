@@ -186,9 +186,9 @@ Public Class EmergencyLighting4_Large
             If _DesignInspectionItems.Count = 0 Then
                 Dim _items As New List(Of UKFormsShares.InsepctionItemBase)
                 If IsEmergencyLighting2025 Then
-                    UKFormsShares.InitDesignItems_EmergencyLightingLarge_2025(_items, True, Me)
+                    UKFormsShares.UKFormsShares.InitDesignItems_EmergencyLightingLarge_2025(_items, True, Me)
                 Else
-                    UKFormsShares.InitDesignItems_EmergencyLightingLarge(_items, True, Me)
+                    UKFormsShares.UKFormsShares.InitDesignItems_EmergencyLightingLarge(_items, True, Me)
                 End If
 
                 _DesignInspectionItems = InspectedItem.CloneFromBaseList(_items, Me)
@@ -204,9 +204,9 @@ Public Class EmergencyLighting4_Large
             If _InstallInspectionItems.Count = 0 Then
                 Dim _items As New List(Of UKFormsShares.InsepctionItemBase)
                 If IsEmergencyLighting2025 Then
-                    UKFormsShares.InitInstallationItems_EmergencyLightingLarge_2025(_items, True, Me)
+                    UKFormsShares.UKFormsShares.InitInstallationItems_EmergencyLightingLarge_2025(_items, True, Me)
                 Else
-                    UKFormsShares.InitInstallationItems_EmergencyLightingLarge(_items, True, Me)
+                    UKFormsShares.UKFormsShares.InitInstallationItems_EmergencyLightingLarge(_items, True, Me)
                 End If
 
                 _InstallInspectionItems = InspectedItem.CloneFromBaseList(_items, Me)
@@ -221,9 +221,9 @@ Public Class EmergencyLighting4_Large
             If _VerificationInspectionItems.Count = 0 Then
                 Dim _items As New List(Of UKFormsShares.InsepctionItemBase)
                 If IsEmergencyLighting2025 Then
-                    UKFormsShares.InitVerificationItems_EmergencyLightingLarge_2025(_items, True, Me)
+                    UKFormsShares.UKFormsShares.InitVerificationItems_EmergencyLightingLarge_2025(_items, True, Me)
                 Else
-                    UKFormsShares.InitVerificationItems_EmergencyLightingLarge(_items, True, Me)
+                    UKFormsShares.UKFormsShares.InitVerificationItems_EmergencyLightingLarge(_items, True, Me)
                 End If
 
                 _VerificationInspectionItems = InspectedItem.CloneFromBaseList(_items, Me)

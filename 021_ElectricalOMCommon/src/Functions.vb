@@ -991,7 +991,7 @@ Public Module Functions
         If start_attr_v2 Then
             Dim DirName As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\"
             Dim p As New Process()
-            p.StartInfo.FileName = DirName & "Helpers\DeserializeHelp4.exe"
+            p.StartInfo.FileName = (DirName & "Helpers\DeserializeHelp4.exe").Replace("\"c, IO.Path.DirectorySeparatorChar)
             p.StartInfo.UseShellExecute = True
             p.StartInfo.Arguments = "0 """ & _file.Replace(vbNullChar, "") & """ """ & _sfile.Replace(vbNullChar, "") & """"
             p.Start()
@@ -1002,7 +1002,7 @@ Public Module Functions
 
             Dim DirName As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\"
             Dim p As New Process()
-            p.StartInfo.FileName = DirName & "Helpers\DeserializeHelp4.exe"
+            p.StartInfo.FileName = (DirName & "Helpers\DeserializeHelp4.exe").Replace("\"c, IO.Path.DirectorySeparatorChar)
             p.StartInfo.UseShellExecute = False
             p.StartInfo.RedirectStandardInput = True
             p.StartInfo.RedirectStandardOutput = True
@@ -1031,7 +1031,7 @@ Public Module Functions
 
     Public Function DeserializeTemplate4(_file As String) As String
         Dim p As New Process()
-        p.StartInfo.FileName = "Helpers\DeserializeHelp4.exe"
+        p.StartInfo.FileName = IO.Path.GetFullPath("Helpers\DeserializeHelp4.exe".Replace("\"c, IO.Path.DirectorySeparatorChar))
         p.StartInfo.UseShellExecute = False
         p.StartInfo.RedirectStandardInput = True
         p.StartInfo.RedirectStandardOutput = True

@@ -312,6 +312,12 @@ Public Class PDSetting
         PDSettings.SetIr()
     End Sub
     Private underUpdate As Boolean = False
+
+    ''' <summary>Applies the setting's selected value to the curves, as a move of the slider does.</summary>
+    Friend Sub ApplySelected()
+        UpdateSetting()
+        TrackBarValues_ValueChanged(TrackBarValues, EventArgs.Empty)
+    End Sub
     ''' <summary>
     ''' Aggiorna il controllo.
     ''' </summary>

@@ -276,7 +276,7 @@ Partial Public Class db
     'not surre why I skipped the field names starting with underscore but I guess the informations is already tehre and it would look
     'weird to have underscores in x. names
     <Serializable>
-    Class CopiedTie
+    Public Class CopiedTie
         Public Other As db
         Public WayHere As Integer
         Public WayThere As Integer

@@ -620,7 +620,7 @@ Partial Public Class db
             If TypeOf s Is db AndAlso CType(s, db).StreetLight Then
                 dic.Add(s, CType(s, db).VD_TOTAL_REPORT)
                 For Each c As TreeNode In s.Nodes
-                    If c.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso CType(c, element).TypeElement.DiversityCategory = DiversityCategory.Line Then
+                    If c.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso CType(c, element).TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.None Then
                         dic.Add(c, CType(c, element).VD_TOTAL_REPORT)
                     End If
                 Next
@@ -650,7 +650,7 @@ Partial Public Class db
         End If
         ' Every child node must be an element, or the loop cast throws.
         For Each s As element In db.Nodes
-            If s.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso s.TypeElement.DiversityCategory = DiversityCategory.Line Then
+            If s.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso s.TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.None Then
                 tot_points_length += s.length
                 tot_points += s.num
                 If Not cable_points.Contains(s.cable) Then

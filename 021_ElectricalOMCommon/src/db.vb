@@ -109,7 +109,7 @@ Partial Public Class db
     ''' touch voltage setting other than None.
     ''' </summary>
     Public Overrides Function IsSpecialLocation() As Boolean
-        Return If(Me.PremisesSettings IsNot Nothing, Me.PremisesSettings.TouchVoltageSetting <> EnumTouchVoltageSetting.None, False)
+        Return If(Me.PremisesSettings IsNot Nothing, Me.PremisesSettings.TouchVoltageSetting <> PremisesSettings.EnumTouchVoltage.TV_50, False)
     End Function
 
     Public Overrides Function MinVoltsForEarth() As Double

@@ -338,7 +338,7 @@ Partial Public Class element
             TimeAmperesCurveEarth = New TimeAmparesCurve(DeviceInSC, _DeviceSettings, 1, 1, True, 1, Me, Arc_Flash:=False)
         ElseIf use_rcd Then
             If DeviceInRCD.RCD_Adjustable Then
-                TimeAmperesCurveEarth = TimeAmparesCurve.getRCDAjustable(Me, False)
+                TimeAmperesCurveEarth = TimeAmparesCurve.getRCDAjustable(Me, False, 1)
             Else
                 TimeAmperesCurveEarth = New TimeAmparesCurve(DeviceInRCD, Nothing, 1, 1, True, 1, Me, Arc_Flash:=False)
 

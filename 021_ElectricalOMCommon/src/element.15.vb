@@ -639,7 +639,7 @@ Partial Public Class element
 
 
     ''' <summary>
-    ''' True whenever the parent db has premises settings other than SpLOC_50V_120V. It is False
+    ''' True whenever the parent db has premises settings other than TV_50 (50 V). It is False
     ''' with no db parent or no settings.
     ''' </summary>
     Public Overridable Function IsSpecialLocation() As Boolean
@@ -650,7 +650,7 @@ Partial Public Class element
 
                 If parent_db.PremisesSettings IsNot Nothing Then
 
-                    If parent_db.PremisesSettings.TouchVoltageSetting = GlobalData.EnumLocationsTouchVoltageMainEarthing.SpLOC_50V_120V Then
+                    If parent_db.PremisesSettings.TouchVoltageSetting = PremisesSettings.EnumTouchVoltage.TV_50 Then
                         Return False
                     Else
                         Return True

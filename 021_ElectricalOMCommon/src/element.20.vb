@@ -698,7 +698,7 @@ Partial Public Class element
             Return VoltsPhase & "V"
         Else
             ' Delta three-phase loads show both voltages as "three-phase/phase V".
-            If TypeElement IsNot Nothing AndAlso TypeElement.ThreePhaseSetting = Data.FinalCircuits.FC_ELEMENT_TYPE.enumThreePhaseType.onDelta Then
+            If TypeElement IsNot Nothing AndAlso TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TP Then
                 Return VoltsThreePhase & "/" & VoltsPhase & "V"
             Else
                 Return VoltsThreePhase & "V"

@@ -379,6 +379,16 @@ Partial Public Class pdselector2
         EarthRCCB = 1
         EarthALL = 2
         All = 3
+        PDSelection = 4
+        RCD = 5
+        RCBO = 6
+        EAC = 7
+        IKM = 8
+        PD = 9
+        OneDevice = 10
+        pdPassante = 11
+        SELECT_FROM_CATALOG_OR_SET_SETTINGS = 12
+        FREE = 13
     End Enum
 
 End Class

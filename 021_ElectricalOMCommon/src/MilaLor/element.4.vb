@@ -126,7 +126,7 @@ Partial Public Class element
             If DeviceInSC.HasSettings Then
                 Inn = DeviceInSC.getIr(DeviceSettings, False, False)
             Else
-                Inn = CType(DeviceInSC, CustomVDFObjects.DeviceIn).Rating
+                Inn = DeviceInSC.Rating
             End If
             Inn = Inn * getParallelProtectionWithDerating()
         Else
@@ -163,7 +163,7 @@ Partial Public Class element
                         If .DeviceInSC.HasSettings Then
                             Inn = .DeviceInSC.getIr(.DeviceSettings, False, False)
                         Else
-                            Inn = CType(.DeviceInSC, CustomVDFObjects.DeviceIn).Rating
+                            Inn = .DeviceInSC.Rating
                         End If
                         ' The multiplier already includes the parallel derating, so it replaces
                         ' the derating rather than being applied on top of it.
