@@ -46,7 +46,7 @@ Public Class BS7909_6kVA_Tabpage
         Dim report1 = New BS7909_6kVA_Report
 
         'Si el estado es
-        If (c.Status <> ElectricalOMCommon.CertificateBase.CertificateStatus.Issued_Certificate Or stateVars("Power") = "FREE" Or stateVars("Power") = "EDUCATION") Then
+        If (c.Status <> ElectricalOMCommon.CertificateBase.CertificateStatus.Completed Or stateVars("Power") = "FREE" Or stateVars("Power") = "EDUCATION") Then
             ' The status button caption is the default watermark; the FREE and EDUCATION lines
             ' below overwrite it, so they must stay after this line.
             report1.Watermark.Text = _parent.ButtonStatus.Text
@@ -73,7 +73,7 @@ Public Class BS7909_6kVA_Tabpage
         Report1.PrintingSystem.ContinuousPageNumbering = True
         Cursor = Cursors.WaitCursor
 
-        Dim pdf = Dir.Reporting.ToString + getGUID() + ".pdf"
+        Dim pdf = Directories.Dir.Reporting.ToString + getGUID() + ".pdf"
         report1.ExportToPdf(pdf)
 
         Dim rp = New ReportViewerPdf
@@ -99,7 +99,7 @@ Public Class BS7909_6kVA_Tabpage
             ' merge.
             rp.reportFile = EncryptPDF(pdf, rp._allowprint)
         Else
-            Dim fileName = CreateMergedPDF(Dir.Reporting.ToString + getGUID() + ".pdf", pdflist, rp._allowprint, False)
+            Dim fileName = CreateMergedPDF(Directories.Dir.Reporting.ToString + getGUID() + ".pdf", pdflist, rp._allowprint, False)
 
             rp.reportFile = EncryptPDF(fileName, rp._allowprint)
         End If

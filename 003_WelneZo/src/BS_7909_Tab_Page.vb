@@ -37,7 +37,7 @@ Public Class BS_7909_Tab_Page
 
     ' Watermark when the certificate is not valid or the licence is FREE or EDUCATION. The licence
     ' text replaces the status button text, so it takes precedence.
-    If Not c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.valid _
+    If Not c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.Completed _
       Or stateVars("Power") = "FREE" _
       Or stateVars("Power") = "EDUCATION" _
       Then
@@ -91,7 +91,7 @@ Public Class BS_7909_Tab_Page
 
     Dim fileout As String
     Cursor = Cursors.WaitCursor
-    fileout = Dir.Reporting.ToString + getGUID(False) + ".pdf"
+    fileout = Directories.Dir.Reporting.ToString + getGUID(False) + ".pdf"
     report.ExportToPdf(fileout, Nothing)
 
     Dim r As New ElectricalOMCommon.ReportViewerPdf
@@ -120,7 +120,7 @@ Public Class BS_7909_Tab_Page
       If allPDF.Count <= 1 Then
         .reportFile = pdfFunctions.EncryptPDF(fileout, ._allowprint, True)
       Else
-        Dim mergedpdf = pdfFunctions.CreateMergedPDF(Dir.Reporting.ToString + getGUID(False) + ".pdf", allPDF, ._allowprint, False)
+        Dim mergedpdf = pdfFunctions.CreateMergedPDF(Directories.Dir.Reporting.ToString + getGUID(False) + ".pdf", allPDF, ._allowprint, False)
         .reportFile = pdfFunctions.EncryptPDF(mergedpdf, ._allowprint, True)
 
       End If

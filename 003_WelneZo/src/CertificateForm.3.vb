@@ -126,7 +126,7 @@ Partial Public Class CertificateForm
         ' The wording is rewritten only for emergency lighting certificates set to the 2025 fire
         ' alarm standard. It must run after the page Init above has built the controls.
         If c.Type = ElectricalOMCommon.CertificateBase.EnumCertificateType.EmergencyLighting Then
-            If c.FireAlarmStandard = ElectricalOMCommon.CertificateBase.EnumFireAlarmStandard.BS_5839_1_2025 Then
+            If c.FireAlarmStandard = ElectricalOMCommon.CertificateBase.EnumFireAlarmStandard.BS5839_1_2025 Then
                 FixFireAlarmStandard(_certificate_control)
             End If
         End If
@@ -198,7 +198,7 @@ Partial Public Class CertificateForm
     ''' standards are left untouched.
     ''' </summary>
     Public Shared Sub FixFireAlarmStandardReport(c As ElectricalOMCommon.CertificateBase, _ctrl As DevExpress.XtraReports.UI.XtraReport)
-        If c.FireAlarmStandard = ElectricalOMCommon.CertificateBase.EnumFireAlarmStandard.BS_5839_1_2025 Then
+        If c.FireAlarmStandard = ElectricalOMCommon.CertificateBase.EnumFireAlarmStandard.BS5839_1_2025 Then
             For Each ctrl In _ctrl.AllControls(Of DevExpress.XtraReports.UI.XRLabel)
                 If ctrl.Text.Contains("1:2017") = True Then
                     ctrl.Text = ctrl.Text.Replace("1:2017", "1:2025")
@@ -269,10 +269,10 @@ Partial Public Class CertificateForm
         If c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.Completed Then
             ButtonStatus.Text = "Completed"
             ButtonStatus.Image = My.Resources.red_circle
-        ElseIf c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.Review Then
+        ElseIf c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.UnderReview Then
             ButtonStatus.Text = "Under Review"
             ButtonStatus.Image = My.Resources.orange_circle
-        ElseIf c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.DraftNotCompleted Then
+        ElseIf c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.Draft Then
             ButtonStatus.Text = "Draft - Not Completed"
             ButtonStatus.Image = My.Resources.green_circle
         End If
@@ -284,7 +284,7 @@ Partial Public Class CertificateForm
         ToolStripButtonCheck.Enabled = Not c.IsLocked
         ' A locked certificate under review can still be checked. This must stay after the lock
         ' line above, or that line would undo it.
-        If c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.Review Then
+        If c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.UnderReview Then
             ToolStripButtonCheck.Enabled = True
         End If
 

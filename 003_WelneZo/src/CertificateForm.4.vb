@@ -341,7 +341,7 @@ Partial Public Class CertificateForm
 
         If (cs.ShowDialog(Me) = DialogResult.OK) Then
             If cs.RadioButtonUnderConstruction.Checked Then
-                c.Status = CertificateBase.CertificateStatus.UnderConstruction
+                c.Status = CertificateBase.CertificateStatus.Draft
                 c.IsLocked = False
             ElseIf cs.RadioButtonUnderReview.Checked Then
                 c.Status = CertificateBase.CertificateStatus.UnderReview

@@ -408,7 +408,7 @@ Partial Public Class CertificateForm
 sender As Object, e As EventArgs) Handles ToolStripButtonProperties.Click
         ' Properties can only be changed while the certificate is in editing status; otherwise the
         ' user gets a warning and nothing changes.
-        If c.Status = CertificateBase.CertificateStatus.editing Then
+        If c.Status = CertificateBase.CertificateStatus.Draft Then
             Dim k As New CreateCertificate
             k.FromCertificate = c
             If k.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
@@ -431,7 +431,7 @@ sender As Object, e As EventArgs) Handles ToolStripButtonProperties.Click
     End Sub
 
     Private Sub ToolStripButton1_Click_1(sender As Object, e As EventArgs) Handles ToolStripButtonFillFromProject.Click
-        If c.Status = CertificateBase.CertificateStatus.editing Then
+        If c.Status = CertificateBase.CertificateStatus.Draft Then
             ' OrElse short-circuits, so the confirmation box is shown only for non-MW certificate
             ' types. MW types go straight to filling.
             If TypeOf _certificate_control Is MW_TabPages OrElse TypeOf _certificate_control Is MW_TabPages_22 OrElse TypeOf _certificate_control Is MW_TabPages_26 OrElse MessageBox.Show("Please confirm fill from design", "Message", MessageBoxButtons.OKCancel, Windows.Forms.MessageBoxIcon.Question) = Windows.Forms.DialogResult.OK Then

@@ -34,7 +34,7 @@ Partial Class CertificateNumberingSettings
         'CertificateNumberingControlMW
         '
         Me.CertificateNumberingControlMW.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.CertificateNumberingControlMW.CertificateType = ElectricalOMCommon.CertificateBase.EnumCertificateType.MeasuredWattage
+        Me.CertificateNumberingControlMW.CertificateType = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork
         Me.CertificateNumberingControlMW.Location = New System.Drawing.Point(6, 180)
         Me.CertificateNumberingControlMW.Name = "CertificateNumberingControlMW"
         Me.CertificateNumberingControlMW.Size = New System.Drawing.Size(583, 66)
@@ -43,7 +43,7 @@ Partial Class CertificateNumberingSettings
         'CertificateNumberingControlEICR
         '
         Me.CertificateNumberingControlEICR.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.CertificateNumberingControlEICR.CertificateType = ElectricalOMCommon.CertificateBase.EnumCertificateType.Eicr
+        Me.CertificateNumberingControlEICR.CertificateType = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport
         Me.CertificateNumberingControlEICR.Location = New System.Drawing.Point(6, 105)
         Me.CertificateNumberingControlEICR.Name = "CertificateNumberingControlEICR"
         Me.CertificateNumberingControlEICR.Size = New System.Drawing.Size(583, 66)
@@ -52,7 +52,7 @@ Partial Class CertificateNumberingSettings
         'CertificateNumberingControlEIC
         '
         Me.CertificateNumberingControlEIC.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.CertificateNumberingControlEIC.CertificateType = ElectricalOMCommon.CertificateBase.EnumCertificateType.Eic
+        Me.CertificateNumberingControlEIC.CertificateType = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation
         Me.CertificateNumberingControlEIC.Location = New System.Drawing.Point(8, 33)
         Me.CertificateNumberingControlEIC.Name = "CertificateNumberingControlEIC"
         Me.CertificateNumberingControlEIC.Size = New System.Drawing.Size(583, 66)
@@ -61,7 +61,7 @@ Partial Class CertificateNumberingSettings
         'CertificateNumberingFireAlarm
         '
         Me.CertificateNumberingFireAlarm.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.CertificateNumberingFireAlarm.CertificateType = ElectricalOMCommon.CertificateBase.EnumCertificateType.FireAlarm
+        Me.CertificateNumberingFireAlarm.CertificateType = ElectricalOMCommon.CertificateBase.EnumCertificateType.FireDetection
         Me.CertificateNumberingFireAlarm.Location = New System.Drawing.Point(8, 252)
         Me.CertificateNumberingFireAlarm.Name = "CertificateNumberingFireAlarm"
         Me.CertificateNumberingFireAlarm.Size = New System.Drawing.Size(583, 66)

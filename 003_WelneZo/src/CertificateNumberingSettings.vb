@@ -17,11 +17,11 @@ Public Class CertificateNumberingSettings
                 Dim certificateType As Integer
                 ' The control's identity picks the database key, not its CertificateType property.
                 ' A control matching none of these would be saved under 0.
-                If numberingControl Is Me.CertificateNumberingControlEIC Then certificateType = EnumCertificateType.Eic
-                If numberingControl Is Me.CertificateNumberingControlEICR Then certificateType = EnumCertificateType.Eicr
-                If numberingControl Is Me.CertificateNumberingControlMW Then certificateType = EnumCertificateType.MeasuredWattage
+                If numberingControl Is Me.CertificateNumberingControlEIC Then certificateType = EnumCertificateType.ElectricalInstallation
+                If numberingControl Is Me.CertificateNumberingControlEICR Then certificateType = EnumCertificateType.ElectricalInstallationConditionReport
+                If numberingControl Is Me.CertificateNumberingControlMW Then certificateType = EnumCertificateType.MinorWork
                 If numberingControl Is Me.CertificateNumberingControlEmergencyLighting Then certificateType = EnumCertificateType.EmergencyLighting
-                If numberingControl Is Me.CertificateNumberingFireAlarm Then certificateType = EnumCertificateType.FireAlarm
+                If numberingControl Is Me.CertificateNumberingFireAlarm Then certificateType = EnumCertificateType.FireDetection
                 dt = ta.GetDataByType(certificateType)
 
                 ' If a row exists for the type it is updated; otherwise one is inserted, with the
@@ -65,11 +65,11 @@ Public Class CertificateNumberingSettings
         For Each dr As CertificateNumberingRow In dt.Rows
 
             Dim certControl As CertificateNumberingControl = Nothing
-            If dr.CertificateType = EnumCertificateType.Eic Then certControl = Me.CertificateNumberingControlEIC
-            If dr.CertificateType = EnumCertificateType.Eicr Then certControl = Me.CertificateNumberingControlEICR
-            If dr.CertificateType = EnumCertificateType.MeasuredWattage Then certControl = Me.CertificateNumberingControlMW
+            If dr.CertificateType = EnumCertificateType.ElectricalInstallation Then certControl = Me.CertificateNumberingControlEIC
+            If dr.CertificateType = EnumCertificateType.ElectricalInstallationConditionReport Then certControl = Me.CertificateNumberingControlEICR
+            If dr.CertificateType = EnumCertificateType.MinorWork Then certControl = Me.CertificateNumberingControlMW
             If dr.CertificateType = EnumCertificateType.EmergencyLighting Then certControl = Me.CertificateNumberingControlEmergencyLighting
-            If dr.CertificateType = EnumCertificateType.FireAlarm Then certControl = Me.CertificateNumberingFireAlarm
+            If dr.CertificateType = EnumCertificateType.FireDetection Then certControl = Me.CertificateNumberingFireAlarm
 
             ' Rows with an unrecognised type are skipped.
             If certControl IsNot Nothing Then

@@ -48,13 +48,13 @@ Public Class CreateCertificate
         nd.ImageIndex = 4
         Dim subnd As TreeNode = New TreeNode("Electrical Installation Certificate")
         nd.Nodes.Add(subnd)
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation
         subnd = New TreeNode("Electrical Installation Condition Report")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.EICR
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Minor Electrical Installation Works")
         nd.Nodes.Add(subnd)
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.MINOR
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork
         nd.ExpandAll()
         TreeView1.Nodes.Add(nd)
         For Each t As TreeNode In nd.Nodes
@@ -68,13 +68,13 @@ Public Class CreateCertificate
         nd.ImageIndex = 3
         subnd = New TreeNode("Electrical Installation Certificate")
         nd.Nodes.Add(subnd)
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation
         subnd = New TreeNode("Electrical Installation Condition Report")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.EICR
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Minor Electrical Installation Works")
         nd.Nodes.Add(subnd)
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.MINOR
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork
         TreeView1.Nodes.Add(nd)
         For Each t As TreeNode In nd.Nodes
             t.ImageIndex = nd.ImageIndex
@@ -86,13 +86,13 @@ Public Class CreateCertificate
         nd.ImageIndex = 3
         subnd = New TreeNode("Electrical Installation Certificate")
         nd.Nodes.Add(subnd)
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation
         subnd = New TreeNode("Electrical Installation Condition Report")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.EICR
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Minor Electrical Installation Works")
         nd.Nodes.Add(subnd)
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.MINOR
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork
         nd.ExpandAll()
         TreeView1.Nodes.Add(nd)
         For Each t As TreeNode In nd.Nodes
@@ -107,13 +107,13 @@ Public Class CreateCertificate
         nd.ImageIndex = 0
         subnd = New TreeNode("Electrical Installation Certificate")
         nd.Nodes.Add(subnd)
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation
         subnd = New TreeNode("Electrical Installation Condition Report")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.EICR
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Minor Electrical Installation Works")
         nd.Nodes.Add(subnd)
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.MINOR
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork
         TreeView1.Nodes.Add(nd)
         For Each t As TreeNode In nd.Nodes
             t.ImageIndex = nd.ImageIndex
@@ -127,7 +127,7 @@ Public Class CreateCertificate
         nd.SelectedImageIndex = 1
         subnd = New TreeNode("Fire Alarm Dwelling") 'shares the same report with 5839-1-2017
         ' A category, not a type, as for every fire alarm and emergency lighting child.
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmDwelling
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Dwelling
         nd.Nodes.Add(subnd)
         For Each t As TreeNode In nd.Nodes
             t.ImageIndex = nd.ImageIndex
@@ -140,31 +140,31 @@ Public Class CreateCertificate
         nd.ImageIndex = 1
         nd.SelectedImageIndex = 1
         subnd = New TreeNode("Fire Alarm Design")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmDesign
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Design
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Installation")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmInstallation
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Installation
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Commissioning")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmCommissioning
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_COMMISSIONING
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Acceptance")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmAcceptance
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_ACCEPTANCE
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Verification")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmVerification
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Verification
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Inspection and Servicing")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmInspectionServicing
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Inspection
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Modification")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmModification
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Modification
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Device List")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmDeviceList
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_DeviceList
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Portable Fire Extinguishers Service Report")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.PortableFireExtinguisher
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Extinguishers
         nd.Nodes.Add(subnd)
         nd.ExpandAll()
         TreeView1.Nodes.Add(nd)
@@ -177,31 +177,31 @@ Public Class CreateCertificate
         nd.ImageIndex = 1
         nd.SelectedImageIndex = 1
         subnd = New TreeNode("Fire Alarm Design")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmDesign
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Design
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Installation")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmInstallation
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Installation
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Commissioning")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmCommissioning
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_COMMISSIONING
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Acceptance")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmAcceptance
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_ACCEPTANCE
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Verification")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmVerification
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Verification
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Inspection and Servicing")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmInspectionServicing
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Inspection
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Modification")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmModification
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Modification
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Fire Alarm Device List")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmDeviceList
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_DeviceList
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Portable Fire Extinguishers Service Report")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.PortableFireExtinguisher
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_Extinguishers
         nd.Nodes.Add(subnd)
         TreeView1.Nodes.Add(nd)
         For Each t As TreeNode In nd.Nodes
@@ -213,16 +213,16 @@ Public Class CreateCertificate
         nd.ImageIndex = 2
         nd.SelectedImageIndex = 2
         subnd = New TreeNode("Emergency Lighting Small Installation")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EMLSmallInstallation
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EmergencyLightingSmall
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Emergency Lighting Large Installation")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EMLLargeInstallation
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EmergencyLightingLarge
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Emergency Lighting Existing Installation")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EmergencyLightingExistingInstallation
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EmergencyLightingExisting
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Emergency Lighting Inspection")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EMLInspection
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EmergencyLightingInspection
         nd.Nodes.Add(subnd)
         nd.ExpandAll()
         TreeView1.Nodes.Add(nd)
@@ -237,13 +237,13 @@ Public Class CreateCertificate
         nd.ImageIndex = 2
         nd.SelectedImageIndex = 2
         subnd = New TreeNode("Emergency Lighting Small Installation")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EMLSmallInstallation
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EmergencyLightingSmall
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Emergency Lighting Large Installation")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EMLLargeInstallation
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EmergencyLightingLarge
         nd.Nodes.Add(subnd)
         subnd = New TreeNode("Emergency Lighting Inspection")
-        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EMLInspection
+        subnd.Tag = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EmergencyLightingInspection
         nd.Nodes.Add(subnd)
 
         TreeView1.Nodes.Add(nd)
@@ -485,81 +485,81 @@ Public Class CreateCertificate
                 ' Electrical Installation Certificate child. The _Minor categories select its
                 ' Condition Report child, and MINOR categories select its Minor Works child.
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2026 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2026 Then
-                    If est = EnumStandard.BS7671_2026 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC Then
+                    If est = EnumStandard.BS7671_2026 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2026_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2026_Minor Then
-                    If est = EnumStandard.BS7671_2026 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.EICR Then
+                    If est = EnumStandard.BS7671_2026 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2024 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2024 Then
-                    If est = EnumStandard.BS7671_2024 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC Then
+                    If est = EnumStandard.BS7671_2024 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2024_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2024_Minor Then
-                    If est = EnumStandard.BS7671_2024 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.EICR Then
+                    If est = EnumStandard.BS7671_2024 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.MINOR_2024 Then
-                    If est = EnumStandard.BS7671_2024 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.MINOR Then
+                    If est = EnumStandard.BS7671_2024 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2022 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2022 Then
-                    If est = EnumStandard.BS7671_2022 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC Then
+                    If est = EnumStandard.BS7671_2022 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2022_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2022_Minor Then
-                    If est = EnumStandard.BS7671_2022 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.EICR Then
+                    If est = EnumStandard.BS7671_2022 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.MINOR_2022 Then
-                    If est = EnumStandard.BS7671_2022 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.MINOR Then
+                    If est = EnumStandard.BS7671_2022 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC Then
-                    If est = EnumStandard.BS7671_2018 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC Then
+                    If est = EnumStandard.BS7671_2018 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_Minor Then
-                    If est = EnumStandard.BS7671_2018 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.EICR Then
+                    If est = EnumStandard.BS7671_2018 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.MINOR Then
-                    If est = EnumStandard.BS7671_2018 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.MINOR Then
+                    If est = EnumStandard.BS7671_2018 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
                 ' The BS 5839-1:2025 node sits above the 2017 node in the tree, so when both tests
                 ' could match, the 2025 node is reached first.
-                If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmCommissioning Then
-                    If est = EnumStandard.BS5839_1_2017 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.FireAlarm Then
+                If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_COMMISSIONING Then
+                    If est = EnumStandard.BS5839_1_2017 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.FireDetection Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
                 End If
-                If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarmCommissioning Then
-                    If est = EnumStandard.BS5839_1_2025 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.FireAlarm Then
+                If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_COMMISSIONING Then
+                    If est = EnumStandard.BS5839_1_2025 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.FireDetection Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
                     End If
@@ -636,7 +636,7 @@ Public Class CreateCertificate
             CheckBoxReducedEICInspection.Checked = FromCertificate.ReducedEICInspectionItems
             ' Overrides the visibility AfterSelect set during SelectTreeNode. Here it depends only
             ' on the certificate's Type, not on the edition.
-            CheckBoxReducedEICInspection.Visible = FromCertificate.Type = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC
+            CheckBoxReducedEICInspection.Visible = FromCertificate.Type = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation
             Me.Text = "Certificate properties"
         Else
             TextBoxName.Text = "Certificate"
@@ -826,11 +826,11 @@ Public Class CreateCertificate
             OK_Button.Enabled = False
         Else
             Dim et As ElectricalOMCommon.CertificateBase.EnumCertificateType = CType(TreeView1.SelectedNode.Tag, ElectricalOMCommon.CertificateBase.EnumCertificateType)
-            ComboBoxCategory.Visible = et = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC OrElse et = ElectricalOMCommon.CertificateBase.EnumCertificateType.EICR
+            ComboBoxCategory.Visible = et = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation OrElse et = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport
             ' DB schedule options appear only for EIC and EICR under the 2022, 2024 and 2026
             ' editions, never for 2018.
-            GroupBoxDBSchedules.Visible = TreeView1.SelectedNode.Parent IsNot Nothing AndAlso (TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2022 OrElse TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2024 OrElse TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2026) AndAlso (et = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC OrElse et = ElectricalOMCommon.CertificateBase.EnumCertificateType.EICR)
-            CheckBoxReducedEICInspection.Visible = TreeView1.SelectedNode.Parent IsNot Nothing AndAlso (TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2022 OrElse TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2024 OrElse TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2026) AndAlso et = ElectricalOMCommon.CertificateBase.EnumCertificateType.EIC
+            GroupBoxDBSchedules.Visible = TreeView1.SelectedNode.Parent IsNot Nothing AndAlso (TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2022 OrElse TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2024 OrElse TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2026) AndAlso (et = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation OrElse et = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport)
+            CheckBoxReducedEICInspection.Visible = TreeView1.SelectedNode.Parent IsNot Nothing AndAlso (TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2022 OrElse TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2024 OrElse TreeView1.SelectedNode.Parent.Tag = EnumStandard.BS7671_2026) AndAlso et = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation
             ' Regenerated on every selection change, overwriting anything typed into TextBoxNo.
             SetCertificateNumbering()
             TextBoxType.Text = (TreeView1.SelectedNode.Parent.Text + " | " + TreeView1.SelectedNode.Text)

@@ -480,7 +480,7 @@ Partial Public Class DB_TestResults
                     Dim suf As String = ""
                     Try
                         If _dbtest.DBRows(index).CircuitNo.Contains(".") Then
-                            suf = _dbtest.DBRows(index).CircuitNo.Split(".", StringSplitOptions.None)(1)
+                            suf = _dbtest.DBRows(index).CircuitNo.Split({"."}, StringSplitOptions.None)(1)
                         End If
                     Catch ex As Exception
 

@@ -135,7 +135,7 @@ Partial Public Class EICR_Page3
             'supply settings
             If db1.useCPD = True Then
                 ExtraSupplySettings1.TextEditSupplyBSEN.Text = db1.DeviceInSC.DeviceFamelyParent.Compliance
-                Dim is_mcb As Boolean = db1.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.mcb Or db1.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.mini_circuit_breaker
+                Dim is_mcb As Boolean = db1.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.mcb
                 ExtraSupplySettings1.TextEditSupplyPDType.Text = db1.DeviceInSC.MCBCurveType
                 ExtraSupplySettings1.TextEditSupplyPDRating.Text = db1.DeviceInSC.getEffectiveRating(db1.DeviceSettings)
                 ExtraSupplySettings1.TextEditSupplyPDkA.Text = db1.protection_KA
@@ -201,10 +201,10 @@ Partial Public Class EICR_Page3
 
         ' Only DNO and EarthElectrode select a radio button. For any other value, both buttons
         ' keep their current state.
-        If c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DNO Then
+        If c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DistributorsFacility Then
             RadioButtonMeansOfEarthingDistributor.Checked = True
         Else
-            If c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthElectrode Then
+            If c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthingElectrode Then
                 RadioButtonMeansOfEarthingElectrode.Checked = True
             End If
         End If
@@ -324,10 +324,10 @@ Partial Public Class EICR_Page3
         ' If neither earthing option is checked, the certificate keeps its existing means of
         ' earthing.
         If RadioButtonMeansOfEarthingDistributor.Checked = True Then
-            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DNO
+            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DistributorsFacility
         Else
             If RadioButtonMeansOfEarthingElectrode.Checked = True Then
-                c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthElectrode
+                c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthingElectrode
             End If
         End If
 

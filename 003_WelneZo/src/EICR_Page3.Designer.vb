@@ -118,7 +118,7 @@ Partial Class EICR_Page3
         Me.LabelControl55 = New DevExpress.XtraEditors.LabelControl()
         Me.ComboBoxEditProterctiveMeasurementsForShock = New DevExpress.XtraEditors.ComboBoxEdit()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.ExtraSupplySettings1 = New ExtraSupplySettings()
+        Me.ExtraSupplySettings1 = New ExtraSupplySettings_26()
         CType(Me.GroupControl2, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupControl2.SuspendLayout()
         CType(Me.DateNextInspection.Properties, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -52,7 +52,7 @@ Partial Public Class EICR_Page3
     Friend WithEvents ComboBoxWater As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents DateNextInspection As DevExpress.XtraEditors.DateEdit
     Friend WithEvents CheckEditSetNextInspectionDate As DevExpress.XtraEditors.CheckEdit
-    Friend WithEvents ExtraSupplySettings1 As ExtraSupplySettings
+    Friend WithEvents ExtraSupplySettings1 As ExtraSupplySettings_26
     Friend WithEvents ComboBoxEditMainSwitchRCDType As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents PanelMaxDemand As Panel

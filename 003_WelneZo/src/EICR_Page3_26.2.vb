@@ -54,11 +54,11 @@ Partial Public Class EICR_Page3_26
         ExtraSupplySettings1.LoadData(c.SupplySettings, cert_form)
 
         ' 2870
-        If (c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.TNSupply) Then
+        If (c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DistributorsFacility) Then
             ' Only TN supply and TT arrangement map to a radio button. Any other means of earthing
             ' leaves both buttons as they were.
             RadioButtonMeansOfEarthingDistributor.Checked = True
-        ElseIf (c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.TTArrangement) Then
+        ElseIf (c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthingElectrode) Then
             RadioButtonMeansOfEarthingElectrode.Checked = True
         End If
 
@@ -181,9 +181,9 @@ Partial Public Class EICR_Page3_26
 
         ' 2870
         If (RadioButtonMeansOfEarthingDistributor.Checked) Then
-            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.TNSupply
+            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DistributorsFacility
         ElseIf (RadioButtonMeansOfEarthingElectrode.Checked) Then
-            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.TTArrangement
+            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthingElectrode
         End If
 
         c.P2_EarthElectrodeType = ComboBoxEditElectrodeType.Text

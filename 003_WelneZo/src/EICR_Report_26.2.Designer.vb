@@ -4,7 +4,7 @@ Partial Class EICR_Report_26
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponentPart2()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(EICR_Report_26))
-        XrLabel69.ForeColor = Color.White
+        XrLabel69.ForeColor = Drawing.Color.White
         XrLabel69.LocationFloat = New DevExpress.Utils.PointFloat(0F, 0F)
         XrLabel69.Name = "XrLabel69"
         XrLabel69.Padding = New DevExpress.XtraPrinting.PaddingInfo(2.0F, 2.0F, 0F, 0F, 100.0F)
@@ -16,7 +16,7 @@ Partial Class EICR_Report_26
         XrLabel69.StylePriority.UseTextAlignment = False
         XrLabel69.Text = "SECTION D. EXTENT OF THE INSTALLATION AND LIMITATIONS OF THE INSPECTION AND TESTING"
         XrLabel69.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
-        XrLabel40.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel40.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel40.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel40.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_D_AgreedLimitations]")})
         XrLabel40.Font = New DevExpress.Drawing.DXFont("Arial", 8F)
@@ -42,7 +42,7 @@ Partial Class EICR_Report_26
         XrLabel81.StylePriority.UseTextAlignment = False
         XrLabel81.Text = resources.GetString("XrLabel81.Text")
         XrLabel81.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrPanel3.BackColor = Color.FromArgb(CByte(218), CByte(218), CByte(218))
+        XrPanel3.BackColor = Drawing.Color.FromArgb(CByte(218), CByte(218), CByte(218))
         XrPanel3.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrPanel3.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {XrLabel90, XrLabel39, XrLabel78, XrLabel77, XrLabel76, XrLabel75, XrLabel34, XrLabel30, XrLabel33, XrLabel27, XrLabel28, XrLabel25, XrLabel26, XrLabel24, XrLabel22, XrLabel23, XrLabel17, XrLabel16, XrLabel15, XrLabel13, XrLabel14, XrLabel10, XrLabel12, XrLabel6, XrLabel9, XrLabel38, XrLabel37, XrLabel36, XrLabel35, XrLabel31, XrLabel32})
         XrPanel3.LocationFloat = New DevExpress.Utils.PointFloat(0F, 312F)
@@ -50,7 +50,7 @@ Partial Class EICR_Report_26
         XrPanel3.SizeF = New SizeF(748.0001F, 186F)
         XrPanel3.StylePriority.UseBackColor = False
         XrPanel3.StylePriority.UseBorders = False
-        XrLabel90.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel90.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel90.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel90.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_OccupierPostCode]")})
         XrLabel90.Font = New DevExpress.Drawing.DXFont("Arial", 8F)
@@ -64,7 +64,7 @@ Partial Class EICR_Report_26
         XrLabel90.StylePriority.UseTextAlignment = False
         XrLabel90.TextAlignment = DevExpress.XtraPrinting.TextAlignment.BottomRight
         XrLabel90.TextFormatString = "Post code:{0}"
-        XrLabel39.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel39.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel39.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel39.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_Prev_Cert_No]")})
         XrLabel39.Font = New DevExpress.Drawing.DXFont("Arial", 8F)
@@ -77,7 +77,7 @@ Partial Class EICR_Report_26
         XrLabel39.StylePriority.UseFont = False
         XrLabel39.StylePriority.UseTextAlignment = False
         XrLabel39.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel78.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel78.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel78.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel78.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_Records_HeldBy_report]")})
         XrLabel78.Font = New DevExpress.Drawing.DXFont("Arial", 8F)
@@ -113,7 +113,7 @@ Partial Class EICR_Report_26
         XrLabel76.StylePriority.UseTextAlignment = False
         XrLabel76.Text = "Address:"
         XrLabel76.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel75.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel75.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel75.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel75.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_Occupier]")})
         XrLabel75.Font = New DevExpress.Drawing.DXFont("Arial", 8F)
@@ -151,7 +151,7 @@ Partial Class EICR_Report_26
         XrLabel30.StylePriority.UseTextAlignment = False
         XrLabel30.Text = "Records of installation available" & vbCrLf & "(Regulation 651.1):"
         XrLabel30.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel33.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel33.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel33.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrLabel33.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_Records_Available_Report]")})
         XrLabel33.Font = New DevExpress.Drawing.DXFont("DejaVu Sans", 9F, DevExpress.Drawing.DXFontStyle.Regular, DevExpress.Drawing.DXGraphicsUnit.Point, New DevExpress.Drawing.DXFontAdditionalProperty() {New DevExpress.Drawing.DXFontAdditionalProperty("GdiCharSet", CType(161, Byte))})
@@ -164,7 +164,7 @@ Partial Class EICR_Report_26
         XrLabel33.StylePriority.UseFont = False
         XrLabel33.StylePriority.UseTextAlignment = False
         XrLabel33.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
-        XrLabel27.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel27.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel27.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel27.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_Date_Prev_Inspection_report]")})
         XrLabel27.Font = New DevExpress.Drawing.DXFont("Arial", 8F)
@@ -200,7 +200,7 @@ Partial Class EICR_Report_26
         XrLabel25.StylePriority.UseTextAlignment = False
         XrLabel25.Text = "years"
         XrLabel25.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel26.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel26.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel26.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel26.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_EvidenceOfAletrnation_Years_Report]")})
         XrLabel26.Font = New DevExpress.Drawing.DXFont("Arial", 9F)
@@ -236,7 +236,7 @@ Partial Class EICR_Report_26
         XrLabel22.StylePriority.UseTextAlignment = False
         XrLabel22.Text = "Evidence of alteration" & vbCrLf & "or additions:"
         XrLabel22.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel23.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel23.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel23.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrLabel23.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_EvidenceOfAletrnation_report]")})
         XrLabel23.Font = New DevExpress.Drawing.DXFont("DejaVu Sans", 9F, DevExpress.Drawing.DXFontStyle.Regular, DevExpress.Drawing.DXGraphicsUnit.Point, New DevExpress.Drawing.DXFontAdditionalProperty() {New DevExpress.Drawing.DXFontAdditionalProperty("GdiCharSet", CType(161, Byte))})
@@ -260,7 +260,7 @@ Partial Class EICR_Report_26
         XrLabel17.StylePriority.UseTextAlignment = False
         XrLabel17.Text = "years"
         XrLabel17.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel16.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel16.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel16.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel16.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_AgeOfInstallation]")})
         XrLabel16.Font = New DevExpress.Drawing.DXFont("Arial", 9F)
@@ -284,7 +284,7 @@ Partial Class EICR_Report_26
         XrLabel15.StylePriority.UseTextAlignment = False
         XrLabel15.Text = "Estimated age of electrical installation:"
         XrLabel15.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel13.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel13.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel13.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrLabel13.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_Premises_Other_Description_report]")})
         XrLabel13.Font = New DevExpress.Drawing.DXFont("DejaVu Sans", 8.5F)
@@ -308,7 +308,7 @@ Partial Class EICR_Report_26
         XrLabel14.StylePriority.UseTextAlignment = False
         XrLabel14.Text = "Other:"
         XrLabel14.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel10.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel10.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel10.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrLabel10.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_Premises_Industrial_report]")})
         XrLabel10.Font = New DevExpress.Drawing.DXFont("DejaVu Sans", 9F, DevExpress.Drawing.DXFontStyle.Regular, DevExpress.Drawing.DXGraphicsUnit.Point, New DevExpress.Drawing.DXFontAdditionalProperty() {New DevExpress.Drawing.DXFontAdditionalProperty("GdiCharSet", CType(161, Byte))})
@@ -343,7 +343,7 @@ Partial Class EICR_Report_26
         XrLabel6.StylePriority.UseTextAlignment = False
         XrLabel6.Text = "Commercial"
         XrLabel6.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel9.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel9.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel9.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrLabel9.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_Premises_Commercial_report]")})
         XrLabel9.Font = New DevExpress.Drawing.DXFont("DejaVu Sans", 9F, DevExpress.Drawing.DXFontStyle.Regular, DevExpress.Drawing.DXGraphicsUnit.Point, New DevExpress.Drawing.DXFontAdditionalProperty() {New DevExpress.Drawing.DXFontAdditionalProperty("GdiCharSet", CType(161, Byte))})
@@ -367,7 +367,7 @@ Partial Class EICR_Report_26
         XrLabel38.StylePriority.UseTextAlignment = False
         XrLabel38.Text = "Domestic"
         XrLabel38.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel37.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel37.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel37.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrLabel37.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_Premises_Domestic_report]")})
         XrLabel37.Font = New DevExpress.Drawing.DXFont("DejaVu Sans", 9F, DevExpress.Drawing.DXFontStyle.Regular, DevExpress.Drawing.DXGraphicsUnit.Point, New DevExpress.Drawing.DXFontAdditionalProperty() {New DevExpress.Drawing.DXFontAdditionalProperty("GdiCharSet", CType(161, Byte))})
@@ -391,7 +391,7 @@ Partial Class EICR_Report_26
         XrLabel36.StylePriority.UseTextAlignment = False
         XrLabel36.Text = "Description of premises:"
         XrLabel36.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel35.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel35.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel35.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel35.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_C_OccupierAddress]")})
         XrLabel35.Font = New DevExpress.Drawing.DXFont("Arial", 8F)
@@ -405,10 +405,10 @@ Partial Class EICR_Report_26
         XrLabel35.StylePriority.UseFont = False
         XrLabel35.StylePriority.UseTextAlignment = False
         XrLabel35.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopLeft
-        XrLabel31.BackColor = Color.FromArgb(CByte(0), CByte(128), CByte(255))
+        XrLabel31.BackColor = Drawing.Color.FromArgb(CByte(0), CByte(128), CByte(255))
         XrLabel31.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel31.Font = New DevExpress.Drawing.DXFont("Arial", 10F, DevExpress.Drawing.DXFontStyle.Bold)
-        XrLabel31.ForeColor = Color.White
+        XrLabel31.ForeColor = Drawing.Color.White
         XrLabel31.LocationFloat = New DevExpress.Utils.PointFloat(0F, 0F)
         XrLabel31.Name = "XrLabel31"
         XrLabel31.Padding = New DevExpress.XtraPrinting.PaddingInfo(2.0F, 2.0F, 0F, 0F, 100.0F)
@@ -431,7 +431,7 @@ Partial Class EICR_Report_26
         XrLabel32.StylePriority.UseTextAlignment = False
         XrLabel32.Text = "Occupier:"
         XrLabel32.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel21.BackColor = Color.FromArgb(CByte(255), CByte(255), CByte(255))
+        XrLabel21.BackColor = Drawing.Color.FromArgb(CByte(255), CByte(255), CByte(255))
         XrLabel21.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel21.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[CertificateNumber]")})
         XrLabel21.Font = New DevExpress.Drawing.DXFont("Arial", 9F)
@@ -444,7 +444,7 @@ Partial Class EICR_Report_26
         XrLabel21.StylePriority.UseFont = False
         XrLabel21.StylePriority.UseTextAlignment = False
         XrLabel21.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleCenter
-        XrLabel20.BackColor = Color.Silver
+        XrLabel20.BackColor = Drawing.Color.Silver
         XrLabel20.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrLabel20.Font = New DevExpress.Drawing.DXFont("Arial", 9F, DevExpress.Drawing.DXFontStyle.Bold)
         XrLabel20.LocationFloat = New DevExpress.Utils.PointFloat(370F, 39.99999F)
@@ -458,7 +458,7 @@ Partial Class EICR_Report_26
         XrLabel20.StylePriority.UseTextAlignment = False
         XrLabel20.Text = "Certificate Reference:"
         XrLabel20.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrPanel2.BackColor = Color.FromArgb(CByte(218), CByte(218), CByte(218))
+        XrPanel2.BackColor = Drawing.Color.FromArgb(CByte(218), CByte(218), CByte(218))
         XrPanel2.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrPanel2.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {XrLabel74, XrLabel73, XrLabel11, XrLabel7, XrLabel8})
         XrPanel2.LocationFloat = New DevExpress.Utils.PointFloat(0F, 170F)

@@ -62,7 +62,7 @@ Public Class EICR_TabPages
         End If
         ' A watermark is drawn unless the certificate is issued on a paid licence. The FREE and
         ' EDUCATION texts replace the status text.
-        If c.Status <> CertificateBase.CertificateStatus.Issued Or Functions.stateVars("Power") = "FREE" Or Functions.stateVars("Power") = "EDUCATION" Then
+        If c.Status <> CertificateBase.CertificateStatus.Completed Or Functions.stateVars("Power") = "FREE" Or Functions.stateVars("Power") = "EDUCATION" Then
             report1.Watermark.Text = _parent.ButtonStatus.Text
             If Functions.stateVars("Power") = "FREE" Then
                 report1.Watermark.Text = "Free (non-commercial use)"
@@ -96,7 +96,7 @@ Public Class EICR_TabPages
                 If i < c.ExtraSupplies.Count Then
                     Dim es As SupplySettings = c.ExtraSupplies.Item(i)
                     Dim sub1 As New DevExpress.XtraReports.UI.XRSubreport
-                    sub1.ReportSource = ExtraSupplySettings.getReport(es, c)
+                    sub1.ReportSource = ExtraSupplySettings_26.getReport(es, c)
                     report1.Detail1.Controls.Add(sub1)
                     sub1.LocationF = New PointF(0.0, report1.Detail1.HeightF + 5)
                     sub1.WidthF = report1.PageWidth - report1.Margins.Right - report1.Margins.Left

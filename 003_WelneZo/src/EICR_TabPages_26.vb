@@ -56,7 +56,7 @@ Public Class EICR_TabPages_26
 
         ' Status text is used as the watermark; free and education licences replace it, even on
         ' issued reports.
-        If ((c.Status <> CertificateBase.CertificateStatus.Issued) Or (stateVars("Power") = "FREE") Or (stateVars("Power") = "EDUCATION")) Then
+        If ((c.Status <> CertificateBase.CertificateStatus.Completed) Or (stateVars("Power") = "FREE") Or (stateVars("Power") = "EDUCATION")) Then
             r.Watermark.Text = _parent.ButtonStatus.Text
             If (stateVars("Power") = "FREE") Then
                 r.Watermark.Text = "Free (non-commercial use)"
@@ -100,7 +100,7 @@ Public Class EICR_TabPages_26
 
                     Dim Tes As ElectricalOMCommon.SupplySettings = c.ExtraSupplies(i)
                     Dim xsub As New XRSubreport
-                    xsub.ReportSource = ExtraSupplySettings.getReport(Tes, c)
+                    xsub.ReportSource = ExtraSupplySettings_26.getReport(Tes, c)
                     r.Detail1.Controls.Add(xsub)
                     ' Each added subreport goes below the band's current height, so supplies stack
                     ' in list order.

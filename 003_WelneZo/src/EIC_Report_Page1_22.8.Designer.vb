@@ -69,10 +69,10 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel178
         '
-        Me.XrLabel178.BackColor = Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel178.BackColor = Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel178.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel178.Font = New Font("Arial", 10.0!, FontStyle.Bold)
-        Me.XrLabel178.ForeColor = Color.White
+        Me.XrLabel178.ForeColor = Drawing.Color.White
         Me.XrLabel178.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 0.0!)
         Me.XrLabel178.Multiline = True
         Me.XrLabel178.Name = "XrLabel178"
@@ -88,7 +88,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrPanel8
         '
-        Me.XrPanel8.BackColor = Color.FromArgb(CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer))
+        Me.XrPanel8.BackColor = Drawing.Color.FromArgb(CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer))
         Me.XrPanel8.Borders = DevExpress.XtraPrinting.BorderSide.All
         Me.XrPanel8.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {Me.XrLabel130, Me.XrLabel131, Me.XrLabel132, Me.XrLabel133, Me.XrLabel134, Me.XrLabel135, Me.XrLabel136, Me.XrLabel137, Me.XrLabel138, Me.XrLabel139, Me.XrLabel129, Me.XrLabel128, Me.XrLabel127, Me.XrLabel118, Me.XrLabel119, Me.XrLabel120, Me.XrLabel121, Me.XrLabel122, Me.XrLabel123, Me.XrLabel124, Me.XrLabel125, Me.XrLabel126, Me.XrLabel106, Me.XrLabel107, Me.XrLabel111, Me.XrLabel112, Me.XrLabel113, Me.XrLabel114, Me.XrLabel115, Me.XrLabel116, Me.XrLabel117, Me.XrLabel88, Me.XrLabel99, Me.XrLabel68, Me.XrLabel79, Me.XrLabel58, Me.XrLabel45, Me.XrLabel29, Me.XrLabel108, Me.XrLabel109, Me.XrLabel110})
         Me.XrPanel8.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 0.0!)
@@ -99,7 +99,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel130
         '
-        Me.XrLabel130.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel130.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel130.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel130.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Inspection_postcode]")})
         Me.XrLabel130.Font = New Font("Arial", 9.0!)
@@ -116,7 +116,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel131
         '
-        Me.XrLabel131.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel131.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel131.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel131.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Inspection_tel]")})
         Me.XrLabel131.Font = New Font("Arial", 9.0!)
@@ -162,7 +162,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel134
         '
-        Me.XrLabel134.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel134.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel134.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel134.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Inspection_reg]")})
         Me.XrLabel134.Font = New Font("Arial", 9.0!)
@@ -178,7 +178,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel135
         '
-        Me.XrLabel135.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel135.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel135.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel135.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Inspection]")})
         Me.XrLabel135.Font = New Font("Arial", 9.0!)
@@ -208,10 +208,10 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel137
         '
-        Me.XrLabel137.BackColor = Color.Gray
+        Me.XrLabel137.BackColor = Drawing.Color.Gray
         Me.XrLabel137.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel137.Font = New Font("Arial", 8.0!, FontStyle.Bold)
-        Me.XrLabel137.ForeColor = Color.White
+        Me.XrLabel137.ForeColor = Drawing.Color.White
         Me.XrLabel137.LocationFloat = New DevExpress.Utils.PointFloat(0.0001011473!, 306.9999!)
         Me.XrLabel137.Multiline = True
         Me.XrLabel137.Name = "XrLabel137"
@@ -241,7 +241,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel139
         '
-        Me.XrLabel139.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel139.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel139.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel139.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Inspection_address]")})
         Me.XrLabel139.Font = New Font("Arial", 9.0!)
@@ -258,7 +258,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel129
         '
-        Me.XrLabel129.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel129.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel129.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel129.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Construction_postcode]")})
         Me.XrLabel129.Font = New Font("Arial", 9.0!)
@@ -275,7 +275,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel128
         '
-        Me.XrLabel128.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel128.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel128.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel128.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Designer_2_postcode]")})
         Me.XrLabel128.Font = New Font("Arial", 9.0!)
@@ -292,7 +292,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel127
         '
-        Me.XrLabel127.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel127.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel127.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel127.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Designer_1_postcode]")})
         Me.XrLabel127.Font = New Font("Arial", 9.0!)
@@ -309,7 +309,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel118
         '
-        Me.XrLabel118.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel118.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel118.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel118.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Construction_tel]")})
         Me.XrLabel118.Font = New Font("Arial", 9.0!)
@@ -355,7 +355,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel121
         '
-        Me.XrLabel121.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel121.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel121.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel121.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Construction_reg]")})
         Me.XrLabel121.Font = New Font("Arial", 9.0!)
@@ -371,7 +371,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel122
         '
-        Me.XrLabel122.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel122.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel122.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel122.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Construction]")})
         Me.XrLabel122.Font = New Font("Arial", 9.0!)
@@ -401,10 +401,10 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel124
         '
-        Me.XrLabel124.BackColor = Color.Gray
+        Me.XrLabel124.BackColor = Drawing.Color.Gray
         Me.XrLabel124.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel124.Font = New Font("Arial", 10.0!, FontStyle.Bold)
-        Me.XrLabel124.ForeColor = Color.White
+        Me.XrLabel124.ForeColor = Drawing.Color.White
         Me.XrLabel124.LocationFloat = New DevExpress.Utils.PointFloat(0.0002456434!, 216.0!)
         Me.XrLabel124.Name = "XrLabel124"
         Me.XrLabel124.Padding = New DevExpress.XtraPrinting.PaddingInfo(2.0!, 2.0!, 0!, 0!, 100.0!)
@@ -433,7 +433,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel126
         '
-        Me.XrLabel126.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel126.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel126.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel126.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Construction_address]")})
         Me.XrLabel126.Font = New Font("Arial", 9.0!)
@@ -450,7 +450,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel106
         '
-        Me.XrLabel106.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel106.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel106.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel106.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Designer_2_tel]")})
         Me.XrLabel106.Font = New Font("Arial", 9.0!)
@@ -496,7 +496,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel112
         '
-        Me.XrLabel112.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel112.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel112.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel112.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Designer_2_reg]")})
         Me.XrLabel112.Font = New Font("Arial", 9.0!)
@@ -512,7 +512,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel113
         '
-        Me.XrLabel113.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel113.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel113.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel113.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Designer_2]")})
         Me.XrLabel113.Font = New Font("Arial", 9.0!)
@@ -542,10 +542,10 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel115
         '
-        Me.XrLabel115.BackColor = Color.Gray
+        Me.XrLabel115.BackColor = Drawing.Color.Gray
         Me.XrLabel115.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel115.Font = New Font("Arial", 10.0!, FontStyle.Bold)
-        Me.XrLabel115.ForeColor = Color.White
+        Me.XrLabel115.ForeColor = Drawing.Color.White
         Me.XrLabel115.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 117.0!)
         Me.XrLabel115.Name = "XrLabel115"
         Me.XrLabel115.Padding = New DevExpress.XtraPrinting.PaddingInfo(2.0!, 2.0!, 0!, 0!, 100.0!)
@@ -574,7 +574,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel117
         '
-        Me.XrLabel117.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel117.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel117.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel117.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Designer_2_address]")})
         Me.XrLabel117.Font = New Font("Arial", 9.0!)
@@ -591,7 +591,7 @@ Partial Public Class EIC_Report_Page1_22
         '
         'XrLabel88
         '
-        Me.XrLabel88.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrLabel88.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.XrLabel88.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel88.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P2_Designer_1_tel]")})
         Me.XrLabel88.Font = New Font("Arial", 9.0!)

@@ -27,7 +27,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel100.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel100.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel100.Font = New Drawing.Font("Arial", 10.0!, Drawing.FontStyle.Bold)
-        XrLabel100.ForeColor = Color.White
+        XrLabel100.ForeColor = Drawing.Color.White
         XrLabel100.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 0.0!)
         XrLabel100.Name = "XrLabel100"
         XrLabel100.Padding = New DevExpress.XtraPrinting.PaddingInfo(2.0!, 2.0!, 0.0!, 0.0!, 100.0!)
@@ -73,7 +73,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel19.Text = "Issued in accordance with British Standard BS 7671 - Requirements for Electrical I" &
     "nstallations"
         XrLabel19.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
-        XrPanel5.BackColor = Color.FromArgb(218, 218, 218)
+        XrPanel5.BackColor = Drawing.Color.FromArgb(218, 218, 218)
         XrPanel5.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrPanel5.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {XrPictureBox5, XrPictureBox4, XrLabel80, XrLabel73, XrLabel74, XrLabel75, XrLabel76, XrLabel77, XrLabel78, XrLabel47, XrLabel48, XrLabel49, XrLabel50, XrLabel51, XrLabel52, XrLabel53, XrLabel54, XrLabel56, XrLabel57, XrLabel71, XrLabel72})
         XrPanel5.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 615.0001!)
@@ -81,7 +81,7 @@ Partial Public Class EIC_Report_Page1_All
         XrPanel5.SizeF = New Drawing.SizeF(748.0001!, 181.9999!)
         XrPanel5.StylePriority.UseBackColor = False
         XrPanel5.StylePriority.UseBorders = False
-        XrPictureBox5.BackColor = Color.White
+        XrPictureBox5.BackColor = Drawing.Color.White
         XrPictureBox5.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrPictureBox5.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "ImageSource", "[P1_Inspection_2_Sign]")})
         XrPictureBox5.LocationFloat = New DevExpress.Utils.PointFloat(75.34486!, 159.9999!)
@@ -90,7 +90,7 @@ Partial Public Class EIC_Report_Page1_All
         XrPictureBox5.Sizing = DevExpress.XtraPrinting.ImageSizeMode.StretchImage
         XrPictureBox5.StylePriority.UseBackColor = False
         XrPictureBox5.StylePriority.UseBorders = False
-        XrPictureBox4.BackColor = Color.White
+        XrPictureBox4.BackColor = Drawing.Color.White
         XrPictureBox4.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrPictureBox4.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "ImageSource", "[P1_Inspection_1_Sign]")})
         XrPictureBox4.LocationFloat = New DevExpress.Utils.PointFloat(76.04301!, 127.9161!)
@@ -132,7 +132,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel74.StylePriority.UseTextAlignment = False
         XrLabel74.Text = "Name"
         XrLabel74.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
-        XrLabel75.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel75.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel75.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel75.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_Inspection_2]")})
         XrLabel75.Font = New Drawing.Font("Arial", 8.0!)
@@ -157,7 +157,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel76.StylePriority.UseTextAlignment = False
         XrLabel76.Text = "Date"
         XrLabel76.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
-        XrLabel77.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel77.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel77.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel77.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_Inspection_2_DateReport]")})
         XrLabel77.Font = New Drawing.Font("Arial", 8.0!)
@@ -193,7 +193,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel47.StylePriority.UseTextAlignment = False
         XrLabel47.Text = "Inspector"
         XrLabel47.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel48.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel48.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel48.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel48.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_Inspection_Reg_120_133]")})
         XrLabel48.Font = New Drawing.Font("Arial", 8.0!)
@@ -228,7 +228,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel50.StylePriority.UseTextAlignment = False
         XrLabel50.Text = "Name"
         XrLabel50.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
-        XrLabel51.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel51.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel51.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel51.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_Inspection_1]")})
         XrLabel51.Font = New Drawing.Font("Arial", 8.0!)
@@ -253,7 +253,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel52.StylePriority.UseTextAlignment = False
         XrLabel52.Text = "Date"
         XrLabel52.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
-        XrLabel53.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel53.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel53.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel53.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_Inspection_1_DateReport]")})
         XrLabel53.Font = New Drawing.Font("Arial", 8.0!)
@@ -302,10 +302,10 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel57.Text = "The extent of liability of the signatory/signatories is limited to the work descri" &
     "bed above as the subject of this certificate. "
         XrLabel57.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel71.BackColor = Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel71.BackColor = Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel71.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel71.Font = New Drawing.Font("Arial", 10.0!, Drawing.FontStyle.Bold)
-        XrLabel71.ForeColor = Color.White
+        XrLabel71.ForeColor = Drawing.Color.White
         XrLabel71.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 0.0!)
         XrLabel71.Name = "XrLabel71"
         XrLabel71.Padding = New DevExpress.XtraPrinting.PaddingInfo(2.0!, 2.0!, 0.0!, 0.0!, 100.0!)
@@ -328,7 +328,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel72.StylePriority.UseTextAlignment = False
         XrLabel72.Text = "Details of departures from BS 7671 (Regulations 120.3, 133.5):"
         XrLabel72.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrPanel4.BackColor = Color.FromArgb(CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer))
+        XrPanel4.BackColor = Drawing.Color.FromArgb(CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer))
         XrPanel4.Borders = DevExpress.XtraPrinting.BorderSide.All
         XrPanel4.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {XrPictureBox8, XrLabel55, XrLabel59, XrLabel60, XrLabel61, XrLabel62, XrLabel63, XrLabel64, XrLabel65, XrLabel66, XrLabel67, XrLabel69, XrLabel70})
         XrPanel4.LocationFloat = New DevExpress.Utils.PointFloat(0.0001240552!, 450.0!)
@@ -336,7 +336,7 @@ Partial Public Class EIC_Report_Page1_All
         XrPanel4.SizeF = New Drawing.SizeF(748.0!, 160.0!)
         XrPanel4.StylePriority.UseBackColor = False
         XrPanel4.StylePriority.UseBorders = False
-        XrPictureBox8.BackColor = Color.White
+        XrPictureBox8.BackColor = Drawing.Color.White
         XrPictureBox8.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrPictureBox8.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "ImageSource", "[P1_Construction_1_Sign]")})
         XrPictureBox8.LocationFloat = New DevExpress.Utils.PointFloat(76.0429!, 135.0001!)
@@ -356,7 +356,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel55.StylePriority.UseTextAlignment = False
         XrLabel55.Text = "Constructor "
         XrLabel55.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel59.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel59.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel59.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel59.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_Construction_Reg_120_133]")})
         XrLabel59.Font = New Drawing.Font("Arial", 8.0!)
@@ -391,7 +391,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel61.StylePriority.UseTextAlignment = False
         XrLabel61.Text = "Name"
         XrLabel61.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
-        XrLabel62.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel62.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel62.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel62.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_Construction_1]")})
         XrLabel62.Font = New Drawing.Font("Arial", 8.0!)
@@ -416,7 +416,7 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel63.StylePriority.UseTextAlignment = False
         XrLabel63.Text = "Date"
         XrLabel63.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleRight
-        XrLabel64.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel64.BackColor = Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel64.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel64.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[P1_Construction_1_DateReport]")})
         XrLabel64.Font = New Drawing.Font("Arial", 8.0!)
@@ -465,10 +465,10 @@ Partial Public Class EIC_Report_Page1_All
         XrLabel67.Text = "The extent of liability of the signatory/signatories is limited to the work descri" &
     "bed above as the subject of this certificate. "
         XrLabel67.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
-        XrLabel69.BackColor = Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel69.BackColor = Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel69.Borders = DevExpress.XtraPrinting.BorderSide.None
         XrLabel69.Font = New Drawing.Font("Arial", 10.0!, Drawing.FontStyle.Bold)
-        XrLabel69.ForeColor = Color.White
+        XrLabel69.ForeColor = Drawing.Color.White
         XrLabel69.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 0.0!)
         XrLabel69.Name = "XrLabel69"
         XrLabel69.Padding = New DevExpress.XtraPrinting.PaddingInfo(2.0!, 2.0!, 0.0!, 0.0!, 100.0!)

@@ -289,7 +289,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrPanel12.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {XrLabel283, XrLabel282})
         XrPanel12.LocationFloat = New DevExpress.Utils.PointFloat(1.304808F, 888F)
         XrPanel12.Name = "XrPanel12"
-        XrPanel12.SizeF = New Drawing.SizeF(746.6949F, 165.9999F)
+        XrPanel12.SizeF = New System.Drawing.SizeF(746.6949F, 165.9999F)
         XrPanel12.StylePriority.UseBackColor = False
         XrPanel12.StylePriority.UseBorders = False
         ' 
@@ -303,7 +303,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel283.Multiline = True
         XrLabel283.Name = "XrLabel283"
         XrLabel283.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel283.SizeF = New Drawing.SizeF(741.6951F, 133.9999F)
+        XrLabel283.SizeF = New System.Drawing.SizeF(741.6951F, 133.9999F)
         XrLabel283.StylePriority.UseBackColor = False
         XrLabel283.StylePriority.UseBorders = False
         XrLabel283.StylePriority.UseFont = False
@@ -320,7 +320,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel282.Multiline = True
         XrLabel282.Name = "XrLabel282"
         XrLabel282.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel282.SizeF = New Drawing.SizeF(745.7468F, 23.00001F)
+        XrLabel282.SizeF = New System.Drawing.SizeF(745.7468F, 23.00001F)
         XrLabel282.StylePriority.UseBackColor = False
         XrLabel282.StylePriority.UseBorders = False
         XrLabel282.StylePriority.UseFont = False
@@ -336,7 +336,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrPanel8.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {XrLabel127, XrLabel88, XrLabel99, XrLabel68, XrLabel79, XrLabel58, XrLabel45, XrLabel29, XrLabel108, XrLabel109, XrLabel110})
         XrPanel8.LocationFloat = New DevExpress.Utils.PointFloat(0F, 666F)
         XrPanel8.Name = "XrPanel8"
-        XrPanel8.SizeF = New Drawing.SizeF(747.9998F, 150F)
+        XrPanel8.SizeF = New System.Drawing.SizeF(747.9998F, 150F)
         XrPanel8.StylePriority.UseBackColor = False
         XrPanel8.StylePriority.UseBorders = False
         ' 
@@ -349,7 +349,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel127.LocationFloat = New DevExpress.Utils.PointFloat(325.3016F, 124F)
         XrLabel127.Name = "XrLabel127"
         XrLabel127.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel127.SizeF = New Drawing.SizeF(152.6984F, 19.00001F)
+        XrLabel127.SizeF = New System.Drawing.SizeF(152.6984F, 19.00001F)
         XrLabel127.StylePriority.UseBackColor = False
         XrLabel127.StylePriority.UseBorders = False
         XrLabel127.StylePriority.UseFont = False
@@ -366,7 +366,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel88.LocationFloat = New DevExpress.Utils.PointFloat(587.3015F, 124.0002F)
         XrLabel88.Name = "XrLabel88"
         XrLabel88.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel88.SizeF = New Drawing.SizeF(152.6984F, 19.00001F)
+        XrLabel88.SizeF = New System.Drawing.SizeF(152.6984F, 19.00001F)
         XrLabel88.StylePriority.UseBackColor = False
         XrLabel88.StylePriority.UseBorders = False
         XrLabel88.StylePriority.UseFont = False
@@ -381,7 +381,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel99.Multiline = True
         XrLabel99.Name = "XrLabel99"
         XrLabel99.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel99.SizeF = New Drawing.SizeF(106F, 19.00001F)
+        XrLabel99.SizeF = New System.Drawing.SizeF(106F, 19.00001F)
         XrLabel99.StylePriority.UseBorders = False
         XrLabel99.StylePriority.UseFont = False
         XrLabel99.StylePriority.UseTextAlignment = False
@@ -396,7 +396,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel68.Multiline = True
         XrLabel68.Name = "XrLabel68"
         XrLabel68.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel68.SizeF = New Drawing.SizeF(105.9999F, 30.00001F)
+        XrLabel68.SizeF = New System.Drawing.SizeF(105.9999F, 30.00001F)
         XrLabel68.StylePriority.UseBorders = False
         XrLabel68.StylePriority.UseFont = False
         XrLabel68.StylePriority.UseTextAlignment = False
@@ -412,7 +412,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel79.LocationFloat = New DevExpress.Utils.PointFloat(587.9999F, 92.00001F)
         XrLabel79.Name = "XrLabel79"
         XrLabel79.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel79.SizeF = New Drawing.SizeF(152.6985F, 19.00002F)
+        XrLabel79.SizeF = New System.Drawing.SizeF(152.6985F, 19.00002F)
         XrLabel79.StylePriority.UseBackColor = False
         XrLabel79.StylePriority.UseBorders = False
         XrLabel79.StylePriority.UseFont = False
@@ -428,7 +428,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel58.LocationFloat = New DevExpress.Utils.PointFloat(83.99998F, 62.00002F)
         XrLabel58.Name = "XrLabel58"
         XrLabel58.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel58.SizeF = New Drawing.SizeF(656F, 19.00001F)
+        XrLabel58.SizeF = New System.Drawing.SizeF(656F, 19.00001F)
         XrLabel58.StylePriority.UseBackColor = False
         XrLabel58.StylePriority.UseBorders = False
         XrLabel58.StylePriority.UseFont = False
@@ -442,7 +442,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel45.LocationFloat = New DevExpress.Utils.PointFloat(1.304849F, 61.99999F)
         XrLabel45.Name = "XrLabel45"
         XrLabel45.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel45.SizeF = New Drawing.SizeF(80.69514F, 19.00001F)
+        XrLabel45.SizeF = New System.Drawing.SizeF(80.69514F, 19.00001F)
         XrLabel45.StylePriority.UseBorders = False
         XrLabel45.StylePriority.UseFont = False
         XrLabel45.StylePriority.UseTextAlignment = False
@@ -458,7 +458,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel29.LocationFloat = New DevExpress.Utils.PointFloat(0F, 22.99995F)
         XrLabel29.Name = "XrLabel29"
         XrLabel29.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel29.SizeF = New Drawing.SizeF(315.9999F, 29.99998F)
+        XrLabel29.SizeF = New System.Drawing.SizeF(315.9999F, 29.99998F)
         XrLabel29.StylePriority.UseBackColor = False
         XrLabel29.StylePriority.UseBorders = False
         XrLabel29.StylePriority.UseFont = False
@@ -477,7 +477,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel108.Multiline = True
         XrLabel108.Name = "XrLabel108"
         XrLabel108.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel108.SizeF = New Drawing.SizeF(747.9999F, 23F)
+        XrLabel108.SizeF = New System.Drawing.SizeF(747.9999F, 23F)
         XrLabel108.StylePriority.UseBackColor = False
         XrLabel108.StylePriority.UseBorders = False
         XrLabel108.StylePriority.UseFont = False
@@ -493,7 +493,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel109.LocationFloat = New DevExpress.Utils.PointFloat(1.304849F, 92.00001F)
         XrLabel109.Name = "XrLabel109"
         XrLabel109.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel109.SizeF = New Drawing.SizeF(50.69516F, 15.91668F)
+        XrLabel109.SizeF = New System.Drawing.SizeF(50.69516F, 15.91668F)
         XrLabel109.StylePriority.UseBorders = False
         XrLabel109.StylePriority.UseFont = False
         XrLabel109.StylePriority.UseTextAlignment = False
@@ -510,7 +510,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel110.Multiline = True
         XrLabel110.Name = "XrLabel110"
         XrLabel110.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel110.SizeF = New Drawing.SizeF(394F, 51.00015F)
+        XrLabel110.SizeF = New System.Drawing.SizeF(394F, 51.00015F)
         XrLabel110.StylePriority.UseBackColor = False
         XrLabel110.StylePriority.UseBorders = False
         XrLabel110.StylePriority.UseFont = False
@@ -522,7 +522,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrPictureBoxGB.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "ImageSource", "[LogoShceme]")})
         XrPictureBoxGB.LocationFloat = New DevExpress.Utils.PointFloat(200F, 0F)
         XrPictureBoxGB.Name = "XrPictureBoxGB"
-        XrPictureBoxGB.SizeF = New Drawing.SizeF(156F, 64F)
+        XrPictureBoxGB.SizeF = New System.Drawing.SizeF(156F, 64F)
         XrPictureBoxGB.Sizing = ImageSizeMode.StretchImage
         ' 
         ' XrPictureBox1
@@ -530,7 +530,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrPictureBox1.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "ImageSource", "[Logo]")})
         XrPictureBox1.LocationFloat = New DevExpress.Utils.PointFloat(0F, 0F)
         XrPictureBox1.Name = "XrPictureBox1"
-        XrPictureBox1.SizeF = New Drawing.SizeF(185F, 64F)
+        XrPictureBox1.SizeF = New System.Drawing.SizeF(185F, 64F)
         XrPictureBox1.Sizing = ImageSizeMode.StretchImage
         ' 
         ' XrPanel7
@@ -540,7 +540,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrPanel7.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {XrLabel103, XrLabel104, XrLabel105})
         XrPanel7.LocationFloat = New DevExpress.Utils.PointFloat(0F, 822F)
         XrPanel7.Name = "XrPanel7"
-        XrPanel7.SizeF = New Drawing.SizeF(748F, 60.00012F)
+        XrPanel7.SizeF = New System.Drawing.SizeF(748F, 60.00012F)
         XrPanel7.StylePriority.UseBackColor = False
         XrPanel7.StylePriority.UseBorders = False
         ' 
@@ -553,7 +553,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel103.LocationFloat = New DevExpress.Utils.PointFloat(410F, 25F)
         XrLabel103.Name = "XrLabel103"
         XrLabel103.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel103.SizeF = New Drawing.SizeF(332.9933F, 29.99969F)
+        XrLabel103.SizeF = New System.Drawing.SizeF(332.9933F, 29.99969F)
         XrLabel103.StylePriority.UseBackColor = False
         XrLabel103.StylePriority.UseBorders = False
         XrLabel103.StylePriority.UseFont = False
@@ -569,7 +569,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel104.LocationFloat = New DevExpress.Utils.PointFloat(0F, 0F)
         XrLabel104.Name = "XrLabel104"
         XrLabel104.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel104.SizeF = New Drawing.SizeF(747.0516F, 23.00005F)
+        XrLabel104.SizeF = New System.Drawing.SizeF(747.0516F, 23.00005F)
         XrLabel104.StylePriority.UseBackColor = False
         XrLabel104.StylePriority.UseBorders = False
         XrLabel104.StylePriority.UseFont = False
@@ -585,7 +585,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel105.LocationFloat = New DevExpress.Utils.PointFloat(10.00112F, 25F)
         XrLabel105.Name = "XrLabel105"
         XrLabel105.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel105.SizeF = New Drawing.SizeF(399.9988F, 29.99969F)
+        XrLabel105.SizeF = New System.Drawing.SizeF(399.9988F, 29.99969F)
         XrLabel105.StylePriority.UseBorders = False
         XrLabel105.StylePriority.UseFont = False
         XrLabel105.StylePriority.UseTextAlignment = False
@@ -600,7 +600,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrPanel6.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {XrLabel70, XrLabel36, XrLabel38, XrLabel33, XrLabel37, XrPictureBox6, XrPictureBox7, XrLabel102, XrLabel81, XrLabel82, XrLabel83, XrLabel84, XrLabel85, XrLabel86, XrLabel87, XrLabel90, XrLabel91, XrLabel92, XrLabel93, XrLabel94, XrLabel95, XrLabel96, XrLabel97, XrLabel98, XrLabel100})
         XrPanel6.LocationFloat = New DevExpress.Utils.PointFloat(0F, 412F)
         XrPanel6.Name = "XrPanel6"
-        XrPanel6.SizeF = New Drawing.SizeF(748.0001F, 248F)
+        XrPanel6.SizeF = New System.Drawing.SizeF(748.0001F, 248F)
         XrPanel6.StylePriority.UseBackColor = False
         XrPanel6.StylePriority.UseBorders = False
         ' 
@@ -611,7 +611,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel70.LocationFloat = New DevExpress.Utils.PointFloat(9.007867F, 74.99997F)
         XrLabel70.Name = "XrLabel70"
         XrLabel70.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel70.SizeF = New Drawing.SizeF(404.0002F, 22.99994F)
+        XrLabel70.SizeF = New System.Drawing.SizeF(404.0002F, 22.99994F)
         XrLabel70.StylePriority.UseBorders = False
         XrLabel70.StylePriority.UseFont = False
         XrLabel70.StylePriority.UseTextAlignment = False
@@ -625,7 +625,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel36.LocationFloat = New DevExpress.Utils.PointFloat(9.304683F, 100.0001F)
         XrLabel36.Name = "XrLabel36"
         XrLabel36.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel36.SizeF = New Drawing.SizeF(274.0002F, 17.99991F)
+        XrLabel36.SizeF = New System.Drawing.SizeF(274.0002F, 17.99991F)
         XrLabel36.StylePriority.UseBorders = False
         XrLabel36.StylePriority.UseFont = False
         XrLabel36.StylePriority.UseTextAlignment = False
@@ -639,7 +639,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel38.LocationFloat = New DevExpress.Utils.PointFloat(561.305F, 102F)
         XrLabel38.Name = "XrLabel38"
         XrLabel38.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel38.SizeF = New Drawing.SizeF(142.0569F, 14.99995F)
+        XrLabel38.SizeF = New System.Drawing.SizeF(142.0569F, 14.99995F)
         XrLabel38.StylePriority.UseBorders = False
         XrLabel38.StylePriority.UseFont = False
         XrLabel38.StylePriority.UseTextAlignment = False
@@ -655,7 +655,7 @@ Partial Public Class EIC_Report_Page1_OnePerson_26
         XrLabel33.LocationFloat = New DevExpress.Utils.PointFloat(9.304873F, 120F)
         XrLabel33.Name = "XrLabel33"
         XrLabel33.Padding = New PaddingInfo(2F, 2F, 0F, 0F, 100F)
-        XrLabel33.SizeF = New Drawing.SizeF(733.6914F, 17.99999F)
+        XrLabel33.SizeF = New System.Drawing.SizeF(733.6914F, 17.99999F)
         XrLabel33.StylePriority.UseBackColor = False
         XrLabel33.StylePriority.UseBorders = False
         XrLabel33.StylePriority.UseFont = False

@@ -137,7 +137,7 @@ Public Class EIC_TabPages
                         Dim e As SupplySettings = c.ExtraSupplies(i)
 
                         Dim s As New XRSubreport
-                        s.ReportSource = ExtraSupplySettings.getReport(e, c)
+                        s.ReportSource = ExtraSupplySettings_26.getReport(e, c)
                         Report.Detail2.Controls.Add(s)
                         s.LocationF = New PointF(0, Report.Detail2.HeightF + 10)
                         s.WidthF = Report.PageWidth - Report.Margins.Right - Report.Margins.Left
@@ -259,7 +259,7 @@ Public Class EIC_TabPages
                         Dim e As SupplySettings = c.ExtraSupplies(i)
 
                         Dim s As New XRSubreport
-                        s.ReportSource = ExtraSupplySettings.getReport(e, c)
+                        s.ReportSource = ExtraSupplySettings_26.getReport(e, c)
                         Report.Detail1.Controls.Add(s)
                         s.LocationF = New PointF(0, Report.Detail1.HeightF + 5)
                         s.WidthF = Report.PageWidth - Report.Margins.Right - Report.Margins.Left

@@ -97,7 +97,7 @@ Public Class EIC_TabPages_22
             ' The watermark starts as the status button text and is then overridden by the licence
             ' mode. For example, an issued certificate under "FREE" reads "Free (non-commercial
             ' use)", and an unissued one under a normal licence shows the button text.
-            If (c.Status <> CertificateBase.CertificateStatus.Issued) Or (stateVars("Power") = "FREE") Or (stateVars("Power") = "EDUCATION") Then
+            If (c.Status <> CertificateBase.CertificateStatus.Completed) Or (stateVars("Power") = "FREE") Or (stateVars("Power") = "EDUCATION") Then
                 CType(package.Watermark, DevExpress.XtraPrinting.Drawing.PageWatermark).Text = _parent.ButtonStatus.Text
                 If (stateVars("Power") = "FREE") Then
                     CType(package.Watermark, DevExpress.XtraPrinting.Drawing.PageWatermark).Text = "Free (non-commercial use)"
@@ -170,7 +170,7 @@ Public Class EIC_TabPages_22
                         Dim s As SupplySettings = c.ExtraSupplies(ss)
 
                         Dim xrs As New XRSubreport
-                        xrs.ReportSource = ExtraSupplySettings.getReport(s, c)
+                        xrs.ReportSource = ExtraSupplySettings_26.getReport(s, c)
                         package.Detail2.Controls.Add(xrs)
                         xrs.LocationF = New PointF(0, package.Detail2.HeightF + 10)
                         xrs.WidthF = package.PageWidth - (package.Margins.Right + package.Margins.Left)
@@ -214,7 +214,7 @@ Public Class EIC_TabPages_22
             Cursor = Cursors.WaitCursor
             ' A fresh GUID name per export keeps repeated prints from overwriting each other's
             ' files.
-            Dim reportFile As String = Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf"
+            Dim reportFile As String = Directories.Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf"
 
             package.ExportToPdf(reportFile)
 
@@ -247,7 +247,7 @@ Public Class EIC_TabPages_22
             If files.Count <= 1 Then
                 reportview.reportFile = pdfFunctions.EncryptPDF(reportFile, reportview._allowprint, True)
             Else
-                Dim mergedFile As String = pdfFunctions.CreateMergedPDF(Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf", files, reportview._allowprint, False)
+                Dim mergedFile As String = pdfFunctions.CreateMergedPDF(Directories.Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf", files, reportview._allowprint, False)
                 reportview.reportFile = pdfFunctions.EncryptPDF(mergedFile, reportview._allowprint, True)
             End If
 
@@ -265,7 +265,7 @@ Public Class EIC_TabPages_22
         Else
             Dim package As New EIC_Report_Page1_22() 'frontcover
 
-            If (c.Status <> CertificateBase.CertificateStatus.Issued) Or (stateVars("Power") = "FREE") Or (stateVars("Power") = "EDUCATION") Then
+            If (c.Status <> CertificateBase.CertificateStatus.Completed) Or (stateVars("Power") = "FREE") Or (stateVars("Power") = "EDUCATION") Then
                 CType(package.Watermark, DevExpress.XtraPrinting.Drawing.PageWatermark).Text = _parent.ButtonStatus.Text
                 If (stateVars("Power") = "FREE") Then
                     CType(package.Watermark, DevExpress.XtraPrinting.Drawing.PageWatermark).Text = "Free (non-commercial use)"
@@ -307,7 +307,7 @@ Public Class EIC_TabPages_22
                         Dim s As SupplySettings = c.ExtraSupplies(ss)
 
                         Dim xrs As New XRSubreport
-                        xrs.ReportSource = ExtraSupplySettings.getReport(s, c)
+                        xrs.ReportSource = ExtraSupplySettings_26.getReport(s, c)
                         package.Detail1.Controls.Add(xrs)
                         ' Extra supply subreports use a 5-unit gap in this branch, against 10 in
                         ' the one-person branch.
@@ -371,7 +371,7 @@ Public Class EIC_TabPages_22
             package.PrintingSystem.ContinuousPageNumbering = True
 
             Cursor = Cursors.WaitCursor
-            Dim reportFile As String = Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf"
+            Dim reportFile As String = Directories.Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf"
 
             package.ExportToPdf(reportFile)
 
@@ -399,7 +399,7 @@ Public Class EIC_TabPages_22
             If files.Count <= 1 Then
                 reportview.reportFile = pdfFunctions.EncryptPDF(reportFile, reportview._allowprint, True)
             Else
-                Dim mergedFile As String = pdfFunctions.CreateMergedPDF(Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf", files, reportview._allowprint, False)
+                Dim mergedFile As String = pdfFunctions.CreateMergedPDF(Directories.Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf", files, reportview._allowprint, False)
                 reportview.reportFile = pdfFunctions.EncryptPDF(mergedFile, reportview._allowprint, True)
             End If
 

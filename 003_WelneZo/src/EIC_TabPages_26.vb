@@ -64,7 +64,7 @@ Public Class EIC_TabPages_26
             ' A watermark is drawn when the certificate is not submitted or the licence is FREE or
             ' EDUCATION. It starts as the status button's caption and is replaced by the licence
             ' wording for those two licences.
-            If c.Status <> ElectricalOMCommon.CertificateBase.CertificateStatus.Submitted Or ElectricalOMCommon.Functions.stateVars("Power") = "FREE" Or ElectricalOMCommon.Functions.stateVars("Power") = "EDUCATION" Then
+            If c.Status <> ElectricalOMCommon.CertificateBase.CertificateStatus.Completed Or ElectricalOMCommon.Functions.stateVars("Power") = "FREE" Or ElectricalOMCommon.Functions.stateVars("Power") = "EDUCATION" Then
                 r.Watermark.Text = _parent.ButtonStatus.Text
                 If ElectricalOMCommon.Functions.stateVars("Power") = "FREE" Then
                     r.Watermark.Text = "Free (non-commercial use)"
@@ -118,7 +118,7 @@ Public Class EIC_TabPages_26
                     If i < c.ExtraSupplies.Count Then
                         Dim x As ElectricalOMCommon.SupplySettings = c.ExtraSupplies(i)
                         Dim sub1 As New DevExpress.XtraReports.UI.XRSubreport
-                        sub1.ReportSource = ExtraSupplySettings.getReport(x, c)
+                        sub1.ReportSource = ExtraSupplySettings_26.getReport(x, c)
                         r.Detail2.Controls.Add(sub1)
                         sub1.LocationF = New System.Drawing.PointF(0, r.Detail2.HeightF + 10)
                         sub1.WidthF = r.PageWidth - r.Margins.Right - r.Margins.Left
@@ -186,7 +186,7 @@ Public Class EIC_TabPages_26
             Return viewer.reportFile
         Else
             Dim r As New EIC_Report_Page1_26
-            If c.Status <> ElectricalOMCommon.CertificateBase.CertificateStatus.Submitted Or ElectricalOMCommon.Functions.stateVars("Power") = "FREE" Or ElectricalOMCommon.Functions.stateVars("Power") = "EDUCATION" Then
+            If c.Status <> ElectricalOMCommon.CertificateBase.CertificateStatus.Completed Or ElectricalOMCommon.Functions.stateVars("Power") = "FREE" Or ElectricalOMCommon.Functions.stateVars("Power") = "EDUCATION" Then
                 r.Watermark.Text = _parent.ButtonStatus.Text
                 If ElectricalOMCommon.Functions.stateVars("Power") = "FREE" Then
                     r.Watermark.Text = "Free (non-commercial use)"
@@ -211,7 +211,7 @@ Public Class EIC_TabPages_26
                     If i < c.ExtraSupplies.Count Then
                         Dim x As ElectricalOMCommon.SupplySettings = c.ExtraSupplies(i)
                         Dim sub1 As New DevExpress.XtraReports.UI.XRSubreport
-                        sub1.ReportSource = ExtraSupplySettings.getReport(x, c)
+                        sub1.ReportSource = ExtraSupplySettings_26.getReport(x, c)
                         r.Detail1.Controls.Add(sub1)
                         sub1.LocationF = New System.Drawing.PointF(0, r.Detail1.HeightF + 5)
                         sub1.WidthF = r.PageWidth - r.Margins.Right - r.Margins.Left

@@ -351,9 +351,9 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2
 
         'particulars of the earthing arrangement
         'Means Of Earthing
-        If c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DistributorFacility Then
+        If c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DistributorsFacility Then
             RadioButtonMeansOfEarthingDistributor.Checked = True
-        ElseIf c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.ElectrodeArrangement Then
+        ElseIf c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthingElectrode Then
             RadioButtonMeansOfEarthingElectrode.Checked = True
         End If
 
@@ -507,9 +507,9 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2
         'particulars of the earthing arrangement
         'Means Of Earthing
         If RadioButtonMeansOfEarthingDistributor.Checked Then
-            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DistributorFacility
+            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DistributorsFacility
         ElseIf RadioButtonMeansOfEarthingElectrode.Checked Then
-            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.ElectrodeArrangement
+            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthingElectrode
         End If
 
         'electrode type

@@ -59,7 +59,7 @@ Partial Class ElectricalInstalltionCertifiacatePage2
     Friend WithEvents ComboBoxWater As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents ComboBoxBondingContinuity As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents ComboBoxBondinigEarthContinuity As DevExpress.XtraEditors.ComboBoxEdit
-    Friend WithEvents ExtraSupplySettings1 As WelneZo.ExtraSupplySettings
+    Friend WithEvents ExtraSupplySettings1 As WelneZo.ExtraSupplySettings_26
     Friend WithEvents PanelDesign As System.Windows.Forms.Panel
     Friend WithEvents SimpleButtonDesign1 As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents SimpleButtonInspectionTesting As DevExpress.XtraEditors.SimpleButton

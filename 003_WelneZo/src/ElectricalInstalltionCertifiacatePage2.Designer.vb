@@ -142,7 +142,7 @@ Partial Class ElectricalInstalltionCertifiacatePage2
         Me.LabelControl54 = New DevExpress.XtraEditors.LabelControl()
         Me.LabelControl70 = New DevExpress.XtraEditors.LabelControl()
         Me.ComboBoxEditElectrodeType = New DevExpress.XtraEditors.ComboBoxEdit()
-        Me.ExtraSupplySettings1 = New ExtraSupplySettings()
+        Me.ExtraSupplySettings1 = New ExtraSupplySettings_26()
         CType(Me.GroupControlDesign, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupControlDesign.SuspendLayout()
         CType(Me.Design_1_Tel.Properties, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -59,7 +59,7 @@ Partial Class ElectricalInstalltionCertifiacatePage2_22
     Friend WithEvents ComboBoxWater As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents ComboBoxBondingContinuity As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents ComboBoxBondinigEarthContinuity As DevExpress.XtraEditors.ComboBoxEdit
-    Friend WithEvents ExtraSupplySettings1 As ExtraSupplySettings
+    Friend WithEvents ExtraSupplySettings1 As ExtraSupplySettings_26
     Friend WithEvents PanelDesign As Panel
     Friend WithEvents SimpleButtonDesign1 As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents SimpleButtonInspectionTesting As DevExpress.XtraEditors.SimpleButton

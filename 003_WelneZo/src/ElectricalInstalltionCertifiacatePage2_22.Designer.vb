@@ -144,7 +144,7 @@ Partial Class ElectricalInstalltionCertifiacatePage2_22
         LabelControl54 = New DevExpress.XtraEditors.LabelControl()
         LabelControl70 = New DevExpress.XtraEditors.LabelControl()
         ComboBoxEditElectrodeType = New DevExpress.XtraEditors.ComboBoxEdit()
-        ExtraSupplySettings1 = New ExtraSupplySettings()
+        ExtraSupplySettings1 = New ExtraSupplySettings_26()
         CType(GroupControlDesign, ComponentModel.ISupportInitialize).BeginInit()
         GroupControlDesign.SuspendLayout()
         CType(Design_1_Tel.Properties, ComponentModel.ISupportInitialize).BeginInit()

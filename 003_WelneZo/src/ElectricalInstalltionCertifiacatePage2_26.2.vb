@@ -305,7 +305,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2_26
         ' both radios as they were.
         If c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.Distributor Then
             RadioButtonMeansOfEarthingDistributor.Checked = True
-        ElseIf c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.Electrode Then
+        ElseIf c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthingElectrode Then
             RadioButtonMeansOfEarthingElectrode.Checked = True
         End If
 

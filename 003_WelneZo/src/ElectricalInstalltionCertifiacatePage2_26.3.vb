@@ -38,7 +38,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2_26
         If Me.RadioButtonMeansOfEarthingDistributor.Checked Then
             c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.Distributor
         ElseIf Me.RadioButtonMeansOfEarthingElectrode.Checked Then
-            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.ElectrodeFitted
+            c.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthingElectrode
         End If
         c.P2_EarthElectrodeType = Me.ComboBoxEditElectrodeType.Text
         c.P2_EarthElectrodeResistance = Me.TextEditElectrodeResistance.Text

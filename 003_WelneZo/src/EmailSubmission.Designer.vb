@@ -90,7 +90,7 @@ Partial Class EmailSubmission
         ' 
         ' TextBoxEx1
         ' 
-        TextBoxEx1.BorderStyle = BorderStyle.FixedSingle
+        TextBoxEx1.BorderStyle = Windows.Forms.BorderStyle.FixedSingle
         TextBoxEx1.Enabled = False
         TextBoxEx1.Location = New Point(21, 87)
         TextBoxEx1.Name = "TextBoxEx1"

@@ -24,7 +24,7 @@ Public Class EmergencyLighting1_TabPage
         End If
         Dim report As New EIC_Report_Page1
 
-        If c.Status <> ElectricalOMCommon.CertificateBase.CertificateStatus.Live Or
+        If c.Status <> ElectricalOMCommon.CertificateBase.CertificateStatus.Completed Or
       ElectricalOMCommon.Functions.stateVars("Power") = "FREE" Or
         ElectricalOMCommon.Functions.stateVars("Power") = "EDUCATION" Then
 

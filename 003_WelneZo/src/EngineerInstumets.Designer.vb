@@ -116,7 +116,7 @@ Partial Class EngineerInstumets
         ' Label7
         ' 
         Label7.Anchor = AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
-        Label7.BorderStyle = BorderStyle.Fixed3D
+        Label7.BorderStyle = Windows.Forms.BorderStyle.Fixed3D
         Label7.Location = New Point(0, 360)
         Label7.Name = "Label7"
         Label7.Size = New Size(513, 2)
@@ -126,7 +126,7 @@ Partial Class EngineerInstumets
         ' Label9
         ' 
         Label9.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
-        Label9.BorderStyle = BorderStyle.Fixed3D
+        Label9.BorderStyle = Windows.Forms.BorderStyle.Fixed3D
         Label9.Location = New Point(0, 52)
         Label9.Name = "Label9"
         Label9.Size = New Size(513, 2)

@@ -116,7 +116,7 @@ Public Class ExtraSupplySettings_26
     ''' </summary>
     Public Sub Fill(c As SupplySettings)
         If RadioButtonTNS.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNS
-        If RadioButtonTNCS_PME.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNCS_PME
+        If RadioButtonTNCS_PME.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNCS
         If RadioButtonTNCS_PMB.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNCS_PMB
         If RadioButtonTNC.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNC
         If RadioButtonTT.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TT
@@ -130,25 +130,25 @@ Public Class ExtraSupplySettings_26
         ' Only the count for the active type is written. The other type's count is left as it was.
         If c.P2_TypeOfLiveConductor = CertificateBase.TypeOfLiveConductor.AC Then
             If RadioButtonAC1.Checked Then
-                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.AC1
+                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC._1_2
             ElseIf RadioButtonAC1_3.Checked Then
-                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.AC13
+                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC._1_3
             ElseIf RadioButtonAC2.Checked Then
-                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.AC23
+                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC._2_3
             ElseIf RadioButtonAC3.Checked Then
-                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.AC33
+                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC._3_3
             ElseIf RadioButtonAC3_4.Checked Then
-                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.AC34
+                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC._3_4
             ElseIf RadioButtonAC_OTHER.Checked Then
-                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.ACOther
+                c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.Other
             End If
         Else
             If RadioButtonDC2.Checked Then
-                c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC.DC2
+                c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC._2
             ElseIf RadioButtonDC3.Checked Then
-                c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC.DC3
+                c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC._3
             ElseIf RadioButtonDC_OTHER.Checked Then
-                c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC.DCOther
+                c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC.Other
             End If
         End If
         ' Both Other texts are saved even while their boxes are disabled.
@@ -180,7 +180,7 @@ Public Class ExtraSupplySettings_26
         ' Each radio gets the result of a comparison, so an unrecognised value leaves none
         ' checked.
         RadioButtonTNS.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNS
-        RadioButtonTNCS_PME.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNCS_PME
+        RadioButtonTNCS_PME.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNCS
         RadioButtonTNCS_PMB.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNCS_PMB
         RadioButtonTNC.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNC
         RadioButtonTT.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TT
@@ -188,26 +188,26 @@ Public Class ExtraSupplySettings_26
         ' Any value other than a.c. loads as d.c.
         If c.P2_TypeOfLiveConductor = CertificateBase.TypeOfLiveConductor.AC Then
             RadioButtonAC.Checked = True
-            If c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.AC1 Then
+            If c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC._1_2 Then
                 RadioButtonAC1.Checked = True
-            ElseIf c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.AC13 Then
+            ElseIf c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC._1_3 Then
                 RadioButtonAC1_3.Checked = True
-            ElseIf c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.AC23 Then
+            ElseIf c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC._2_3 Then
                 RadioButtonAC2.Checked = True
-            ElseIf c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.AC33 Then
+            ElseIf c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC._3_3 Then
                 RadioButtonAC3.Checked = True
-            ElseIf c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.AC34 Then
+            ElseIf c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC._3_4 Then
                 RadioButtonAC3_4.Checked = True
-            ElseIf c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.ACOther Then
+            ElseIf c.P2_NumberOfLiveConductorAC = CertificateBase.NumberOfLiveConductorAC.Other Then
                 RadioButtonAC_OTHER.Checked = True
             End If
         Else
             RadioButtonDC.Checked = True
-            If c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC.DC2 Then
+            If c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC._2 Then
                 RadioButtonDC2.Checked = True
-            ElseIf c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC.DC3 Then
+            ElseIf c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC._3 Then
                 RadioButtonDC3.Checked = True
-            ElseIf c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC.DCOther Then
+            ElseIf c.P2_NumberOfLiveConductorDC = CertificateBase.NumberOfLiveConductorDC.Other Then
                 RadioButtonDC_OTHER.Checked = True
             End If
         End If

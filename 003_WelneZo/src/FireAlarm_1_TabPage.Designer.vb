@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class FireAlarm_1_TabPage
+Partial Class FireAlarm_1_Acceptance_TabPage
     Inherits System.Windows.Forms.UserControl
 
     'UserControl overrides dispose to clean up the component list.
@@ -24,7 +24,7 @@ Partial Class FireAlarm_1_TabPage
     Private Sub InitializeComponent()
         Me.TabNavigationPage1 = New DevExpress.XtraBars.Navigation.TabNavigationPage()
         Me.TabPane1 = New DevExpress.XtraBars.Navigation.TabPane()
-        Me.FireAlarmControl_11 = New WelneZo.FireAlarmControl_1()
+        Me.FireAlarmControl_11 = New WelneZo.FireAlarmControl_1_Acceptance()
         Me.TabNavigationPage1.SuspendLayout()
         CType(Me.TabPane1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabPane1.SuspendLayout()
@@ -77,5 +77,5 @@ Partial Class FireAlarm_1_TabPage
     End Sub
     Friend WithEvents TabNavigationPage1 As DevExpress.XtraBars.Navigation.TabNavigationPage
     Friend WithEvents TabPane1 As DevExpress.XtraBars.Navigation.TabPane
-    Friend WithEvents FireAlarmControl_11 As FireAlarmControl_1
+    Friend WithEvents FireAlarmControl_11 As FireAlarmControl_1_Acceptance
 End Class

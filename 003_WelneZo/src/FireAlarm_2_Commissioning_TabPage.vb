@@ -38,7 +38,7 @@ Public Class FireAlarm_2_Commissioning_TabPage
         Dim standard As New FireAlarm2_Commissioning_Report
         ' Incomplete certificates are watermarked with the status button text. Free and education
         ' licences replace that text and also watermark complete certificates.
-        If Not c.Status = CertificateBase.CertificateStatus.Complete _
+        If Not c.Status = CertificateBase.CertificateStatus.Completed _
             Or stateVars("Power") = "FREE" Or stateVars("Power") = "EDUCATION" Then
             standard.Watermark.Text = _parent.ButtonStatus.Text
             If stateVars("Power") = "FREE" Then

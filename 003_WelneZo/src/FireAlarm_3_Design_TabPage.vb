@@ -48,7 +48,7 @@ Public Class FireAlarm_3_Design_TabPage
         Dim standard As New FireAlarm3_Design_Report
         ' The status text is the watermark for incomplete certificates. Free and education licence
         ' text replaces it and applies even when the certificate is complete.
-        If Not c.Status = CertificateBase.CertificateStatus.Complete _
+        If Not c.Status = CertificateBase.CertificateStatus.Completed _
             Or stateVars("Power") = "FREE" Or stateVars("Power") = "EDUCATION" Then
             standard.Watermark.Text = _parent.ButtonStatus.Text
             If stateVars("Power") = "FREE" Then

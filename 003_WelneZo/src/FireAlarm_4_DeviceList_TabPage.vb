@@ -50,7 +50,7 @@ Public Class FireAlarm_4_DeviceList_TabPage
 
         ' Or evaluates all three tests; any draft, free or education certificate gets a watermark,
         ' and the licence text replaces the status caption.
-        If c.Status <> c.CertificateStatus.Issued Or stateVars("Power") = "FREE" Or stateVars("Power") = "EDUCATION" Then
+        If c.Status <> c.CertificateStatus.Completed Or stateVars("Power") = "FREE" Or stateVars("Power") = "EDUCATION" Then
             Reportberichtberichtdesign.Watermark.Text = _parent.ButtonStatus.Text
             If stateVars("Power") = "FREE" Then
                 Reportberichtberichtdesign.Watermark.Text = "Free (non-commercial use)"

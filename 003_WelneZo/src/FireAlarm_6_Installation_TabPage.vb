@@ -66,7 +66,7 @@ Public Class FireAlarm_6_Installation_TabPage
 
         ' A watermark is drawn when the certificate is not completed or the licence is FREE or
         ' EDUCATION. In those licence cases the licence text replaces the status caption.
-        If Not (c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.Completato) Or stateVars("Power") = "FREE" Or stateVars("Power") = "EDUCATION" Then
+        If Not (c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.Completed) Or stateVars("Power") = "FREE" Or stateVars("Power") = "EDUCATION" Then
             '   se non è completato inserisco la marcatura draft 
             rpt.Watermark.Text = _parent.ButtonStatus.Text
 

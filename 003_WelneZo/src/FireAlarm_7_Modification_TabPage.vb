@@ -63,7 +63,7 @@ Public Class FireAlarm_7_Modification_TabPage
 
         ' Drafts and FREE or EDUCATION licences get a red diagonal watermark. The licence wording
         ' overrides the status caption.
-        If Not (c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.Completato) Or stateVars("Power") = "FREE" Or stateVars("Power") = "EDUCATION" Then
+        If Not (c.Status = ElectricalOMCommon.CertificateBase.CertificateStatus.Completed) Or stateVars("Power") = "FREE" Or stateVars("Power") = "EDUCATION" Then
             '   se non è completato inserisco la marcatura draft 
             rpt.Watermark.Text = _parent.ButtonStatus.Text
 

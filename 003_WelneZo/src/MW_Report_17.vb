@@ -7,7 +7,7 @@ Partial Public Class MW_Report_17
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponentPart4()
         XrLabel36.TextAlignment = TextAlignment.MiddleRight
-        XrLabel37.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel37.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel37.Borders = BorderSide.Left Or BorderSide.Top Or BorderSide.Right Or BorderSide.Bottom
         XrLabel37.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "P2_EarthingArrangementResult_IT")})
         XrLabel37.Font = New System.Drawing.Font("DejaVu Sans", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
@@ -37,7 +37,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel35
         '
-        XrLabel35.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel35.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel35.Borders = BorderSide.Left Or BorderSide.Top Or BorderSide.Right Or BorderSide.Bottom
         XrLabel35.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "P2_EarthingArrangementResult_TT")})
         XrLabel35.Font = New System.Drawing.Font("DejaVu Sans", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
@@ -67,7 +67,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel33
         '
-        XrLabel33.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel33.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel33.Borders = BorderSide.Left Or BorderSide.Top Or BorderSide.Right Or BorderSide.Bottom
         XrLabel33.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "P2_EarthingArrangementResult_TNC")})
         XrLabel33.Font = New System.Drawing.Font("DejaVu Sans", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
@@ -97,7 +97,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel31
         '
-        XrLabel31.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel31.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel31.Borders = BorderSide.Left Or BorderSide.Top Or BorderSide.Right Or BorderSide.Bottom
         XrLabel31.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "P2_EarthingArrangementResult_TNS")})
         XrLabel31.Font = New System.Drawing.Font("DejaVu Sans", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
@@ -127,7 +127,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel28
         '
-        XrLabel28.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel28.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel28.Borders = BorderSide.Left Or BorderSide.Top Or BorderSide.Right Or BorderSide.Bottom
         XrLabel28.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "P2_EarthingArrangementResult_TNCS")})
         XrLabel28.Font = New System.Drawing.Font("DejaVu Sans", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
@@ -157,10 +157,10 @@ Partial Public Class MW_Report_17
         '
         'XrLabel39
         '
-        XrLabel39.BackColor = Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel39.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel39.Borders = BorderSide.None
         XrLabel39.Font = New DevExpress.Drawing.DXFont("Arial", 10.0!, DevExpress.Drawing.DXFontStyle.Bold)
-        XrLabel39.ForeColor = Color.White
+        XrLabel39.ForeColor = System.Drawing.Color.White
         XrLabel39.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 0.0!)
         XrLabel39.Name = "XrLabel39"
         XrLabel39.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
@@ -212,7 +212,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel21
         '
-        XrLabel21.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel21.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel21.Borders = BorderSide.None
         XrLabel21.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "CertificateNumber")})
         XrLabel21.Font = New DevExpress.Drawing.DXFont("Arial", 9.0!)
@@ -228,7 +228,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel20
         '
-        XrLabel20.BackColor = Color.Silver
+        XrLabel20.BackColor = System.Drawing.Color.Silver
         XrLabel20.Borders = BorderSide.Left Or BorderSide.Top Or BorderSide.Right Or BorderSide.Bottom
         XrLabel20.Font = New DevExpress.Drawing.DXFont("Arial", 9.0!, DevExpress.Drawing.DXFontStyle.Bold)
         XrLabel20.LocationFloat = New DevExpress.Utils.PointFloat(275.0!, 39.99999!)
@@ -245,7 +245,7 @@ Partial Public Class MW_Report_17
         '
         'XrPanel1
         '
-        XrPanel1.BackColor = Color.FromArgb(CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer))
+        XrPanel1.BackColor = System.Drawing.Color.FromArgb(CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer), CType(CType(218, Byte), Integer))
         XrPanel1.Borders = BorderSide.Left Or BorderSide.Top Or BorderSide.Right Or BorderSide.Bottom
         XrPanel1.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {XrLabel22, XrLabel23, XrLabel17, XrLabel16, XrLabel14, XrLabel15, XrLabel12, XrLabel13, XrLabel10, XrLabel11, XrLabel7, XrLabel8, XrLabel9, XrLabel4, XrLabel5, XrLabel3, XrLabel2, XrLabel1, XrLabel6})
         XrPanel1.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 65.00002!)
@@ -256,7 +256,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel22
         '
-        XrLabel22.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel22.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel22.Borders = BorderSide.Left Or BorderSide.Top Or BorderSide.Right Or BorderSide.Bottom
         XrLabel22.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "RiskAssesmentReport")})
         XrLabel22.Font = New System.Drawing.Font("DejaVu Sans", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
@@ -286,7 +286,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel17
         '
-        XrLabel17.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel17.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel17.Borders = BorderSide.None
         XrLabel17.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "Date_Completed")})
         XrLabel17.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
@@ -332,7 +332,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel15
         '
-        XrLabel15.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel15.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel15.Borders = BorderSide.None
         XrLabel15.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "DetailsOfExceptions")})
         XrLabel15.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
@@ -363,7 +363,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel13
         '
-        XrLabel13.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel13.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel13.Borders = BorderSide.None
         XrLabel13.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "DetailsOfDepartures")})
         XrLabel13.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
@@ -393,7 +393,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel11
         '
-        XrLabel11.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel11.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel11.Borders = BorderSide.None
         XrLabel11.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "DescriptionOfTheMinorWork")})
         XrLabel11.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
@@ -409,7 +409,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel7
         '
-        XrLabel7.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel7.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel7.Borders = BorderSide.None
         XrLabel7.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "InstallationPostCode")})
         XrLabel7.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
@@ -440,7 +440,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel9
         '
-        XrLabel9.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel9.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel9.Borders = BorderSide.None
         XrLabel9.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
         XrLabel9.LocationFloat = New DevExpress.Utils.PointFloat(617.9999!, 69.99989!)
@@ -456,7 +456,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel4
         '
-        XrLabel4.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel4.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel4.Borders = BorderSide.None
         XrLabel4.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)
         XrLabel4.LocationFloat = New DevExpress.Utils.PointFloat(240.0!, 68.99999!)
@@ -472,7 +472,7 @@ Partial Public Class MW_Report_17
         '
         'XrLabel5
         '
-        XrLabel5.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        XrLabel5.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         XrLabel5.Borders = BorderSide.None
         XrLabel5.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "ClientPostCode")})
         XrLabel5.Font = New DevExpress.Drawing.DXFont("Arial", 8.0!)

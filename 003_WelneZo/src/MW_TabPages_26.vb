@@ -197,7 +197,7 @@ Public Class MW_TabPages_26
 
         ' The status button text is the default watermark. The FREE and EDUCATION power values
         ' replace it, even on finalised certificates.
-        If Not c.Status = CertificateBase.CertificateStatus.Finalised Or Functions.stateVars("Power") = "FREE" Or Functions.stateVars("Power") = "EDUCATION" Then
+        If Not c.Status = CertificateBase.CertificateStatus.Completed Or Functions.stateVars("Power") = "FREE" Or Functions.stateVars("Power") = "EDUCATION" Then
             _report.Watermark.Text = _parent.ButtonStatus.Text
             If Functions.stateVars("Power") = "FREE" Then
                 _report.Watermark.Text = "Free (non-commercial use)"

@@ -24,9 +24,9 @@ Partial Public Class MinorWorks_Page1
 
         LoadData(DirectCast(cert, MinorWorksCertificate))
 
-        EICR_Page1.setDateFormt(DateCompleted)
-        EICR_Page1.setDateFormt(Inspector_Date)
-        EICR_Page1.setDateFormt(Confirmed_date)
+        EICR_Page1_26.setDateFormt(DateCompleted)
+        EICR_Page1_26.setDateFormt(Inspector_Date)
+        EICR_Page1_26.setDateFormt(Confirmed_date)
         ' Done after LoadData, so the panel follows the loaded reviewed state rather than the
         ' designer default.
         Panel1.Enabled = Use_Reviewed.Checked

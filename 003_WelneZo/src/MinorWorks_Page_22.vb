@@ -32,9 +32,9 @@ Partial Public Class MinorWorks_Page_22
         LoadData(cert)
 
 
-        EICR_Page1.setDateFormt(DateCompleted)
-        EICR_Page1.setDateFormt(Inspector_Date)
-        EICR_Page1.setDateFormt(Confirmed_date)
+        EICR_Page1_26.setDateFormt(DateCompleted)
+        EICR_Page1_26.setDateFormt(Inspector_Date)
+        EICR_Page1_26.setDateFormt(Confirmed_date)
 
         ' Runs after LoadData because the review checkbox only gets its stored value there.
         Panel1.Enabled = Use_Reviewed.Checked

@@ -28,9 +28,9 @@ Partial Public Class MinorWorks_Page_26
 
         LoadData(DirectCast(cert, MinorWorksCertificate_22))
 
-        EICR_Page1.setDateFormt(Me.DateCompleted)
-        EICR_Page1.setDateFormt(Me.Inspector_Date)
-        EICR_Page1.setDateFormt(Me.Confirmed_date)
+        EICR_Page1_26.setDateFormt(Me.DateCompleted)
+        EICR_Page1_26.setDateFormt(Me.Inspector_Date)
+        EICR_Page1_26.setDateFormt(Me.Confirmed_date)
 
         ' This runs after LoadData because LoadData sets Use_Reviewed. The reviewer panel can only
         ' be edited when a review is in use.
@@ -87,12 +87,12 @@ Partial Public Class MinorWorks_Page_26
 
         ' Each button is compared on its own. If the saved arrangement matches none of the six,
         ' every button is left unchecked.
-        Me.RadioButtonTNS.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement._TN_S
-        Me.RadioButtonTNCS_PME.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement._TN_C_S_PME
-        Me.RadioButtonTNCS_PMB.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement._TN_C_S_PMB
-        Me.RadioButtonTNC.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement._TN_C
-        Me.RadioButtonTT.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement._TT
-        Me.RadioButtonIT.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement._IT
+        Me.RadioButtonTNS.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNS
+        Me.RadioButtonTNCS_PME.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNCS
+        Me.RadioButtonTNCS_PMB.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNCS_PMB
+        Me.RadioButtonTNC.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNC
+        Me.RadioButtonTT.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TT
+        Me.RadioButtonIT.Checked = c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.IT
 
         Me.TextEditZdb.Text = c.Zdb
         Me.ComboBoxEarthing.Text = c.EarthingConductor

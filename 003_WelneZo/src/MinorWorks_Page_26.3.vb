@@ -29,8 +29,8 @@ Partial Public Class MinorWorks_Page_26
         ' the certificate already had. If more than one were checked, the last matching line would
         ' win, so the order of these checks decides the result.
         If RadioButtonTNS.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNS
-        If RadioButtonTNCS_PME.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TN_C_S_PME
-        If RadioButtonTNCS_PMB.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TN_C_S_PMB
+        If RadioButtonTNCS_PME.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNCS
+        If RadioButtonTNCS_PMB.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNCS_PMB
         If RadioButtonTNC.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TNC
         If RadioButtonTT.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.TT
         If RadioButtonIT.Checked Then c.P2_EarthingArrangement = CertificateBase.EarthingArrangement.IT

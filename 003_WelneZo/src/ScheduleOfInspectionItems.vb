@@ -304,7 +304,7 @@ Public Class ScheduleOfInspectionItems
                 ' the simplified or the full EIC set. DB and bedroom use the simplified set when
                 ' reduced; otherwise DB takes the domestic set and bedroom the full set. Any other
                 ' category takes the full set.
-                If CType(_reference, DBTest).Certificate.Type = CertificateBase.EnumCertificateType.EIC Then
+                If CType(_reference, DBTest).Certificate.Type = CertificateBase.EnumCertificateType.ElectricalInstallation Then
                     refItemBase = New List(Of InsepctionItemBase)
 
                     If CType(_reference, DBTest).Certificate.Category = CertificateBase.EnumCertificateCategory.FIREALARM OrElse CType(_reference, DBTest).Certificate.Category = CertificateBase.EnumCertificateCategory.EMERGENCYLIGHTING Then
@@ -328,7 +328,7 @@ Public Class ScheduleOfInspectionItems
                     End If
 
                     CType(_reference, DBTest).InspectrionItems = InspectedItem.CloneFromBaseList(refItemBase, _reference)
-                ElseIf CType(_reference, DBTest).Certificate.Type = CertificateBase.EnumCertificateType.EICR Then
+                ElseIf CType(_reference, DBTest).Certificate.Type = CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport Then
                     newItems = New List(Of InsepctionItemBase)
                     InitInspectionItemsEICR_Domestic(newItems, False, _reference)
                     CType(_reference, DBTest).InspectrionItems = InspectedItem.CloneFromBaseList(newItems, _reference)

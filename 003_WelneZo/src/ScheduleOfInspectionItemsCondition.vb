@@ -592,7 +592,7 @@ Public Class ScheduleOfInspectionItemsCondition
                 ' Only Minor and EICR DB tests are rebuilt. The template depends on the
                 ' certificate category, and for charging station, PV and sub categories also on
                 ' ReducedEICInspectionItems.
-                If CType(_reference, DBTest).Certificate.Type = CBase.EnumCertificateType.Minor Then
+                If CType(_reference, DBTest).Certificate.Type = CBase.EnumCertificateType.MinorWork Then
                     oldItems = CType(_reference, DBTest)._InspectionItems
                     Dim list As New List(Of InsepctionItemBase)
                     If CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_ChargingStation_Domestic OrElse CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_ChargingStation_NonDomestic OrElse CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_PV_DB OrElse CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_PV_Sub Then
@@ -615,7 +615,7 @@ Public Class ScheduleOfInspectionItemsCondition
 
                     CType(_reference, DBTest).InspectrionItems = InspectedItem.CloneFromBaseList(list, _reference)
                     newItems = CType(_reference, DBTest).InspectrionItems
-                ElseIf CType(_reference, DBTest).Certificate.Type = CBase.EnumCertificateType.EICR Then
+                ElseIf CType(_reference, DBTest).Certificate.Type = CBase.EnumCertificateType.ElectricalInstallationConditionReport Then
                     oldItems = CType(_reference, DBTest)._InspectionItems
                     Dim list As New List(Of InsepctionItemBase)
                     If CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEICR_Domestic Then

@@ -110,7 +110,7 @@ Public Class SumbissionStatus
             ' The setting is read again at click time, so changes made through the link apply at
             ' once.
             If reg.GetValue("email_submission") IsNot Nothing AndAlso CBool(reg.GetValue("email_submission")) Then
-                If System.Windows.MessageBox.Show("Please confirm submission", "Message", System.Windows.MessageBoxButton.OKCancel, System.Windows.MessageBoxImage.Question) = System.Windows.MessageBoxResult.OK Then
+                If MessageBox.Show("Please confirm submission", "Message", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) = DialogResult.OK Then
                     EmailSubmission.SendEmail(EmailSubmission.getEmailer, xe.Attribute("id"), xe.Attribute("number"), xe.Attribute("body"), xe.Attribute("file"), False)
                     ' Rebuilding keeps the rows and lists in step with the documents after
                     ' sending.
@@ -118,7 +118,7 @@ Public Class SumbissionStatus
                 End If
 
             Else
-                System.Windows.MessageBox.Show("The email submission service is not enabled!", "Message", System.Windows.MessageBoxButton.OK, System.Windows.MessageBoxImage.Warning)
+                MessageBox.Show("The email submission service is not enabled!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
         End If
     End Sub

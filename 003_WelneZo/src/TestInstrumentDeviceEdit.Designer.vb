@@ -61,7 +61,7 @@ Partial Class TestInstrumentDeviceEdit
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.SearchLookUpEditCompany = New DevExpress.XtraEditors.SearchLookUpEdit()
         Me.CompanyBindingSource1 = New System.Windows.Forms.BindingSource(Me.components)
-        Me.DataSetUKForms = New Global.DataSetUKForms()
+        Me.DataSetUKForms = New Global.WelneZo.DataSetUKForms()
         Me.SearchLookUpEdit3View = New DevExpress.XtraGrid.Views.Grid.GridView()
         Me.colDescription1 = New DevExpress.XtraGrid.Columns.GridColumn()
         Me.colContactName1 = New DevExpress.XtraGrid.Columns.GridColumn()
@@ -978,7 +978,7 @@ Partial Class TestInstrumentDeviceEdit
     Friend WithEvents UseForZsCheckEdit As DevExpress.XtraEditors.CheckEdit
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents BindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents DataSetUKForms As Global.DataSetUKForms
+    Friend WithEvents DataSetUKForms As Global.WelneZo.DataSetUKForms
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents SearchLookUpEdit1 As DevExpress.XtraEditors.SearchLookUpEdit

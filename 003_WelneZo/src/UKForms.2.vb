@@ -355,7 +355,7 @@ Partial Public Class UKForms
             Else
                 ' A fire alarm certificate offers conversion only under BS5839_1_2017 and when its
                 ' type name does not contain "Dwelling". The label then names the 2025 standard.
-                If Not c Is Nothing AndAlso c.Type = CertificateBase.EnumCertificateType.FireAlarm Then
+                If Not c Is Nothing AndAlso c.Type = CertificateBase.EnumCertificateType.FireDetection Then
                     If c.FireAlarmStandard = CertificateBase.EnumFireAlarmStandard.BS5839_1_2017 Then
                         If Not c.CertificateType.Contains("Dwelling") Then
                             ConvertToEICToolStripMenuItem.Visible = True
@@ -409,10 +409,10 @@ Partial Public Class UKForms
                 certtype = CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport
                 cr = CType(c, ElectricalInstallationCertificate).ConvertToEICR
             ElseIf TypeOf (c) Is ElectricalInstallationConditionReport Then
-                certtype = CertificateBase.EnumCertificateType.ElectricalInstallationCertificate
+                certtype = CertificateBase.EnumCertificateType.ElectricalInstallation
                 cr = CType(c, ElectricalInstallationConditionReport).ConvertToEIC
-            ElseIf Not c Is Nothing AndAlso c.Type = CertificateBase.EnumCertificateType.FireAlarm Then
-                certtype = CertificateBase.EnumCertificateType.FireAlarm
+            ElseIf Not c Is Nothing AndAlso c.Type = CertificateBase.EnumCertificateType.FireDetection Then
+                certtype = CertificateBase.EnumCertificateType.FireDetection
                 cr = c.Clone
                 cr.FireAlarmStandard = CertificateBase.EnumFireAlarmStandard.BS5839_1_2025
             End If

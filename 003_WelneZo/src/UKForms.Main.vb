@@ -348,4 +348,149 @@ Partial Public Class UKForms
         MessageBox.Show("Companies added: " & added, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
+    ''' <summary>
+    ''' The certificate that CreateCertificate's choice names: the tree child is a certificate type under
+    ''' a BS 7671 edition (the combo picks domestic or commercial) or a category under a fire alarm or
+    ''' emergency lighting standard. Nothing where the program has no certificate of that kind.
+    ''' </summary>
+    Public Shared Function NewCertificate(standard As CreateCertificate.EnumStandard, tag As Integer, domestic As Boolean) As CertificateBase
+        Dim c As CertificateBase = Nothing
+        Select Case standard
+            Case CreateCertificate.EnumStandard.BS7671_2018, CreateCertificate.EnumStandard.BS7671_2022, CreateCertificate.EnumStandard.BS7671_2024, CreateCertificate.EnumStandard.BS7671_2026
+                Dim ed As Integer = Array.IndexOf({CreateCertificate.EnumStandard.BS7671_2018, CreateCertificate.EnumStandard.BS7671_2022, CreateCertificate.EnumStandard.BS7671_2024, CreateCertificate.EnumStandard.BS7671_2026}, standard)
+                Select Case CType(tag, CertificateBase.EnumCertificateType)
+                    Case CertificateBase.EnumCertificateType.ElectricalInstallation
+                        c = New ElectricalInstallationCertificate
+                        c.Category = If(domestic, {CertificateBase.EnumCertificateCategory.EIC_Domestic, CertificateBase.EnumCertificateCategory.EIC_Domestic_22, CertificateBase.EnumCertificateCategory.EIC_Domestic_24, CertificateBase.EnumCertificateCategory.EIC_Domestic_26}, {CertificateBase.EnumCertificateCategory.EIC, CertificateBase.EnumCertificateCategory.EIC_22, CertificateBase.EnumCertificateCategory.EIC_24, CertificateBase.EnumCertificateCategory.EIC_26})(ed)
+                    Case CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport
+                        c = New ElectricalInstallationConditionReport
+                        c.Category = If(domestic, {CertificateBase.EnumCertificateCategory.EICR_Domestic, CertificateBase.EnumCertificateCategory.EICR_Domestic_22, CertificateBase.EnumCertificateCategory.EICR_Domestic_24, CertificateBase.EnumCertificateCategory.EICR_Domestic_26}, {CertificateBase.EnumCertificateCategory.EICR, CertificateBase.EnumCertificateCategory.EICR_22, CertificateBase.EnumCertificateCategory.EICR_24, CertificateBase.EnumCertificateCategory.EICR_26})(ed)
+                    Case CertificateBase.EnumCertificateType.MinorWork
+                        c = If(ed = 0, New MinorWorksCertificate, New MinorWorksCertificate_22)
+                        c.Category = {CertificateBase.EnumCertificateCategory.MinorWorks, CertificateBase.EnumCertificateCategory.MinorWorks_22, CertificateBase.EnumCertificateCategory.MinorWorks_24, CertificateBase.EnumCertificateCategory.MinorWorks_26}(ed)
+                End Select
+                If c IsNot Nothing Then c.Type = CType(tag, CertificateBase.EnumCertificateType)
+            Case CreateCertificate.EnumStandard.BS5839_1_2017, CreateCertificate.EnumStandard.BS5839_6_2019, CreateCertificate.EnumStandard.BS5839_1_2025
+                Select Case CType(tag, CertificateBase.EnumCertificateCategory)
+                    Case CertificateBase.EnumCertificateCategory.FireAlarm_ACCEPTANCE : c = New FireAlarm1_Acceptance
+                    Case CertificateBase.EnumCertificateCategory.FireAlarm_COMMISSIONING : c = New FireAlarm2_Commissioning
+                    Case CertificateBase.EnumCertificateCategory.FireAlarm_Design : c = New FireAlarm3_Design
+                    Case CertificateBase.EnumCertificateCategory.FireAlarm_DeviceList : c = New FireAlarm4_DeviceList
+                    Case CertificateBase.EnumCertificateCategory.FireAlarm_Inspection : c = New FireAlarm5_Inspection
+                    Case CertificateBase.EnumCertificateCategory.FireAlarm_Installation : c = New FireAlarm6_Installation
+                    Case CertificateBase.EnumCertificateCategory.FireAlarm_Modification : c = New FireAlarm7_Modification
+                    Case CertificateBase.EnumCertificateCategory.FireAlarm_Verification : c = New FireAlarm8_Verification
+                    Case CertificateBase.EnumCertificateCategory.FireAlarm_Extinguishers : c = New FireAlarm9_Extinguishers
+                    Case CertificateBase.EnumCertificateCategory.FireAlarm_Dwelling : c = New FireAlarm10_Dwelling
+                End Select
+                If c IsNot Nothing Then
+                    c.Type = CertificateBase.EnumCertificateType.FireDetection
+                    c.Category = CType(tag, CertificateBase.EnumCertificateCategory)
+                    If standard = CreateCertificate.EnumStandard.BS5839_1_2025 Then c.FireAlarmStandard = CertificateBase.EnumFireAlarmStandard.BS5839_1_2025
+                End If
+            Case CreateCertificate.EnumStandard.BS_5256_1_2017, CreateCertificate.EnumStandard.BS5266_1_2025
+                Select Case CType(tag, CertificateBase.EnumCertificateCategory)
+                    Case CertificateBase.EnumCertificateCategory.EmergencyLightingSmall : c = New EmergencyLighting1_Small
+                    Case CertificateBase.EnumCertificateCategory.EmergencyLightingInspection : c = New EmergencyLighting3_Inspection
+                    Case CertificateBase.EnumCertificateCategory.EmergencyLightingLarge : c = New EmergencyLighting4_Large
+                End Select
+                If c IsNot Nothing Then
+                    c.Type = CertificateBase.EnumCertificateType.EmergencyLighting
+                    c.Category = CType(tag, CertificateBase.EnumCertificateCategory)
+                    If standard = CreateCertificate.EnumStandard.BS5266_1_2025 Then c.EmergencyLightingStandard = CertificateBase.EnumEmergencyLightingStandard.BS5266_1_2025
+                End If
+        End Select
+        Return c
+    End Function
+
+    ''' <summary>Creates a certificate in the project from CreateCertificate and opens it.</summary>
+    Private Sub ToolStripButtonCreate_Click(sender As Object, e As EventArgs) Handles ToolStripButtonCreate.Click
+        Dim f As New CreateCertificate
+        If f.ShowDialog(Me) <> DialogResult.OK OrElse f.TreeView1.SelectedNode Is Nothing OrElse f.TreeView1.SelectedNode.Parent Is Nothing Then Return
+        Dim c As CertificateBase = NewCertificate(CType(f.TreeView1.SelectedNode.Parent.Tag, CreateCertificate.EnumStandard), CInt(f.TreeView1.SelectedNode.Tag), f.ComboBoxCategory.SelectedIndex = 0)
+        If c Is Nothing Then
+            MessageBox.Show("This certificate is not available", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End If
+        c.ID = Functions.getGUID(False)
+        c.CertificateNumber = f.TextBoxNo.Text
+        c.CertificateDescription = f.TextBoxName.Text
+        c.CertificateDate = f.DateTimePicker1.Value
+        c.ProjectID = f.TextBoxProjectID.Text
+        c.TwoPagesDBSchedule = f.CheckBox2pages.Checked
+        c.PortaidDBSchedule = f.CheckBoxPortraid.Checked
+        c.ReducedEICInspectionItems = f.CheckBoxReducedEICInspection.Checked
+        c.AssociatedClientID = TryCast(f.SearchLookUpEdit1.EditValue, String)
+        c.AssociatedAddressID = TryCast(f.SearchLookUpEdit2.EditValue, String)
+        c.AssociatedEngineerID = TryCast(f.SearchLookUpEdit3.EditValue, String)
+        c.AssociatedCompanyID = TryCast(f.SearchLookUpEdit4.EditValue, String)
+        c.Status = CertificateBase.CertificateStatus.Draft
+        c.Init()
+        SetDataFromDatabase(c, Nothing, Nothing, Nothing, Nothing)
+        Functions._ProjectData(False).Certificates.Add(c)
+        RefreshCerts()
+        _main.is_save()
+        For i As Integer = 0 To GridView1.RowCount - 1
+            If GridView1.GetRow(i) Is c Then
+                LoadCertificate(i)
+                Exit For
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Adds a copy of the focused certificate on the newest edition its type has.</summary>
+    Private Sub ConvertToLatestRegToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConvertToLatestRegToolStripMenuItem.Click, ToolStripButtonConvertToLatestRegulation.Click
+        If GridView1.FocusedRowHandle < 0 Then Return
+        Dim c As CertificateBase = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), CertificateBase)
+        Dim cr As CertificateBase = Nothing
+        If TypeOf c Is MinorWorksCertificate AndAlso c.Category <> CertificateBase.EnumCertificateCategory.MinorWorks_26 Then
+            cr = CType(c, MinorWorksCertificate).ConvertTo2026
+        ElseIf Not c Is Nothing AndAlso Not c.IsEmergencyLighting2025 Then
+            If TypeOf c Is EmergencyLighting1_Small Then cr = CType(c, EmergencyLighting1_Small).ConvertTo2025
+            If TypeOf c Is EmergencyLighting3_Inspection Then cr = CType(c, EmergencyLighting3_Inspection).ConvertTo2025
+            If TypeOf c Is EmergencyLighting4_Large Then cr = CType(c, EmergencyLighting4_Large).ConvertTo2025
+        End If
+        If cr Is Nothing Then
+            MessageBox.Show("This certificate is already on the latest regulation", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
+        cr.UnlockDBTests()
+        Functions._ProjectData(False).Certificates.Add(cr)
+        RefreshCerts()
+        _main.is_save()
+    End Sub
+
+    ''' <summary>
+    ''' Hands the focused certificate's circuit test results to the design: each row tied to a design
+    ''' circuit goes first in that circuit's submitted tests, where length estimates read them.
+    ''' </summary>
+    Private Sub SubmitTestResultsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SubmitTestResultsToolStripMenuItem.Click
+        If GridView1.FocusedRowHandle < 0 Then Return
+        Dim c As CertificateBase = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), CertificateBase)
+        If c Is Nothing OrElse c.DBTests Is Nothing Then Return
+        FillAll()
+        Dim n As Integer = 0
+        For Each t As DBTest In c.DBTests
+            For Each r As DBRow In t.DBRows
+                Dim el As element = r.element
+                If el Is Nothing Then Continue For
+                If el.MobileEOM_Test Is Nothing Then el.MobileEOM_Test = New List(Of DBRow)
+                el.MobileEOM_Test.Insert(0, r.Clone(el, t))
+                n += 1
+            Next
+        Next
+        If n > 0 Then _main.is_save()
+        MessageBox.Show("Test results submitted: " & n, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    Private Sub EstimateLengthsFromSumbitedTestResultsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EstimateLengthsFromSumbitedTestResultsToolStripMenuItem.Click
+        _main.GlobalEstimateLengthFromTestResults()
+    End Sub
+
+    Private Sub GridView1_ShowingEditor(sender As Object, e As CancelEventArgs) Handles GridView1.ShowingEditor
+        ' A locked certificate (under review or completed) is not edited from the list either.
+        Dim c As CertificateBase = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), CertificateBase)
+        e.Cancel = c Is Nothing OrElse c.IsLocked
+    End Sub
+
 End Class
