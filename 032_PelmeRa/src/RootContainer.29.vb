@@ -45,7 +45,7 @@ Partial Public Class RootContainer
             locks = Me.DisableRedraw
         End If
 
-        Dim _switchboard_phase As Elements.Phase = _switchboard.Phase
+        Dim _switchboard_phase As ElectricalOMCommon.Elements.Phase = _switchboard.Phase
 
         Dim _supply As Object
         Dim _supply_index As Integer
@@ -214,7 +214,7 @@ Partial Public Class RootContainer
                 ' A small three-phase business group supplying an L1N_L2N_L3N board is regrown
                 ' after the install.
                 If group.Small3ph AndAlso dbb.kind = Elements.KIND.Business AndAlso Not dbb.isSwitchboard Then
-                    If _switchboard.Phase = Elements.Phase.L1N_L2N_L3N Then
+                    If _switchboard.Phase = ElectricalOMCommon.Elements.Phase.L1N_L2N_L3N Then
                         board.Regrow()
                     End If
                 End If

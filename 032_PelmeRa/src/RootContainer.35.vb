@@ -648,12 +648,12 @@ Partial Public Class RootContainer
     End Function
 #End Region
     Public Sub _update_actions_id_for_redo(ByVal actions_id As UInt64) _
-    Implements ElectricalOMCommon.Undo.IUndoHistoryOwner._update_actions_id_for_redo
+    Implements ElectricalOMCommon.Undo.IUndoRedo._update_actions_id_for_redo
         CType(Me._undo_history, BasicUndoHistory)._update_actions_id_for_redo(actions_id)
     End Sub
 
     Public Sub _update_actions_id_for_undo(ByVal actions_id As UInt64) _
-    Implements ElectricalOMCommon.Undo.IUndoHistoryOwner._update_actions_id_for_undo
+    Implements ElectricalOMCommon.Undo.IUndoRedo._update_actions_id_for_undo
         CType(Me._undo_history, BasicUndoHistory)._update_actions_id_for_undo(actions_id)
     End Sub
 

@@ -200,6 +200,8 @@ Partial Public Class RootContainer
         _redocument_figures()
         _stop_doing_something_about_project_conversions()
         _update_trackbar_active_layer()
+        ' The repair helper finishes a read project with no control and no tree view.
+        If _tree_view IsNot Nothing Then
         _tree_view.ZoomToNodeAllow = False
         _tree_view.AllowMultiTreeSources = AllowMultiTreeSources
         If AllowMultiTreeSources Then
@@ -226,6 +228,7 @@ Partial Public Class RootContainer
             _tree_view.SelectedNode = _active_supply
             _tree_view._RaiseMakeActiveSupply(_active_supply)
             _active_supply.EnsureVisible
+        End If
         End If
         ' Fix undetected old problems
         _reset_ways_visibility_for_old_projects()
@@ -260,7 +263,7 @@ Partial Public Class RootContainer
         _extents = Nothing
 
         ' Zoom to extents of the drawing in any schematics window open.
-        If _schematics_control._main IsNot Nothing AndAlso
+        If _schematics_control IsNot Nothing AndAlso _schematics_control._main IsNot Nothing AndAlso
             Not _schematics_control._main.mainUnderUndoRedo Then
             ' Skipped during undo or redo, so restoring a state does not move the user's view.
             _doc.ZoomExtents()

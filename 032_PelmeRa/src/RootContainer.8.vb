@@ -280,6 +280,8 @@ Partial Public Class RootContainer
     End Sub
 
     Protected Sub _ResetControlInternal(schematics_control As SchematicsControl, Optional layers_box As ToolStripComboBox = Nothing)
+        ' Without a control (the repair helper) the document set beforehand is kept.
+        If schematics_control IsNot Nothing Then
         Dim _base_control As MiviTro.Professional.Control.MiviTroBaseControl = schematics_control.vdfBaseControl
         _width = _base_control.Width
         _height = _base_control.Height
@@ -301,6 +303,7 @@ Partial Public Class RootContainer
         _control = _base_control
         _schematics_control = schematics_control
         _connect_handlers_control()
+        End If
         _layers = _doc.Layers
         If layers_box IsNot Nothing Then
             ' Handlers are removed from the previous layers box before the new one is stored,

@@ -52,6 +52,83 @@ Partial Public Class SchematicsControl
         End Get
     End Property
 
+    ''' <summary>The engine view the schematic is drawn in (the designer's BaseControl).</summary>
+    Public ReadOnly Property vdfBaseControl As MiviTroBaseControl
+        Get
+            Return BaseControl
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Joins the control to its host: the main form (main), its pages box, tree view, property grid
+    ''' and symbols library, and the watermark text. For an opened file the root read from the file
+    ''' (main.OpenedRoot) replaces the empty root and is finished against this control and tree.
+    ''' </summary>
+    Public Sub InitializeSchema(main As Object, layersBox As ToolStripComboBox, tree As ElectricalOMCommon.Tree.TreeView,
+                                property_grid As PropertyGrid, symbols_library_control As SymbolsLibraryControl,
+                                from_open_file As Boolean, water_mark As String)
+        _main = main
+        _layers_box = layersBox
+        PropertyGrid = property_grid
+        _SymbolsLibraryControl = symbols_library_control
+        WaterMark = water_mark
+        If from_open_file AndAlso main IsNot Nothing AndAlso main.OpenedRoot IsNot Nothing Then
+            Root = main.OpenedRoot
+            main.OpenedRoot = Nothing
+            Root._finish_deserialization(Me, layersBox, tree)
+        Else
+            Root.TreeView = tree
+            Root.ResetControl(Me, layersBox)
+        End If
+        ActiveDoc = Root._doc
+    End Sub
+
+    ''' <summary>The host's property grid (the host names it pg).</summary>
+    Public Property pg As PropertyGrid
+        Get
+            Return PropertyGrid
+        End Get
+        Set(value As PropertyGrid)
+            PropertyGrid = value
+        End Set
+    End Property
+
+    ''' <summary>True while the user draws free figures on the schematic (see RootContainer).</summary>
+    Public ReadOnly Property DrawingMode As Boolean
+        Get
+            Return Root IsNot Nothing AndAlso Root.DrawingMode
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' True (and the draw cancelled) when the figure lies wholly outside the view, so the caller
+    ''' skips drawing it; with _force the figure is always drawn.
+    ''' </summary>
+    Public Function CheckDrawBox(fig As vdFigure, render As vdRender, ByRef cancel As Boolean, _force As Boolean) As Boolean
+        If _force OrElse fig Is Nothing OrElse render Is Nothing Then Return False
+        If render.IsBoundaryClip(fig.BoundingBox) Then Return False
+        cancel = True
+        Return True
+    End Function
+
+    ''' <summary>Outlines the figure's box in the given colour and pen width.</summary>
+    Public Sub DrawBaseShapeFigure(fig As vdFigure, col As Color, width As Double, render As vdRender)
+        If fig Is Nothing OrElse render Is Nothing Then Return
+        render.PushPenstyle(New vdGdiPenStyle(col, 255, False, width))
+        render.DrawBoundBox(Nothing, fig.BoundingBox)
+        render.PopPenstyle()
+    End Sub
+
+    Public Sub DrawBaseShape(shape As BaseShape, col As Color, width As Double, render As vdRender)
+        DrawBaseShapeFigure(shape, col, width, render)
+    End Sub
+
+    ''' <summary>True when the element behind the figure is switched off (not active).</summary>
+    Public Function isInactiveTreeNode(treeobj As Primitives.CircuitOM) As Boolean
+        Dim e As element = TryCast(treeobj.TreeNode, element)
+        Return e IsNot Nothing AndAlso Not e.IsActive
+    End Function
+
     ''' <summary>
     ''' Minimum fault sign size in screen pixels. It is converted to drawing units through
     ''' render.PixelSize.

@@ -409,7 +409,7 @@ Partial Public Class RootContainer
     Private Shared Sub _trace_label_menu(_text As String)
     End Sub
 
-    Public Sub _clear_undo_history()
+    Public Sub _clear_undo_history() Implements ElectricalOMCommon.Undo.IUndoHistoryOwner._clear_undo_history
         If _undo_history IsNot Nothing Then _undo_history.ClearAll()
     End Sub
 

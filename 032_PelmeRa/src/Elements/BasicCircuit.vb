@@ -445,7 +445,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         MyBase.SetKind(kind)
     End Sub
 
-    Public Property Group() As Primitives.LayoutOM
+    Public Property Group() As Primitives.LayoutOM Implements Primitives.CircuitOM.Group
         Get
             Return _group
         End Get
@@ -469,7 +469,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     Public Function _terminal_orientation() As Type Implements Primitives.CircuitOM._terminal_orientation
         Return Me.Internal._real_receiver_orientation.GetType
     End Function
-    Public Property RetainOrientation() As Boolean
+    Public Property RetainOrientation() As Boolean Implements Primitives.CircuitOM.RetainOrientation
         Get
             Return _retain_orientation
         End Get
@@ -490,7 +490,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' <summary>
     ''' Undo is recorded even when NoLayoutDependentsForce makes the setter ignore the value.
     ''' </summary>
-    Public Property NoLayoutDependents As Boolean
+    Public Property NoLayoutDependents As Boolean Implements Primitives.CircuitOM.NoLayoutDependents
         Get
             Return _no_layout_dependents
         End Get
@@ -562,7 +562,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             _contact_devices = value
         End Set
     End Property
-    Public Property Devices() As LinkedList(Of BaseShape)()
+    Public Property Devices() As LinkedList(Of BaseShape)() Implements Primitives.CircuitOM.Devices
         Get
             Return _devices
         End Get
@@ -572,7 +572,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             _devices = value
         End Set
     End Property
-    Public Property ExternalDevices() As LinkedList(Of BaseShape)
+    Public Property ExternalDevices() As LinkedList(Of BaseShape) Implements Primitives.CircuitOM.ExternalDevices
         Get
             Return _external_devices
         End Get
@@ -2015,7 +2015,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             Return Me
         End Get
     End Property
-    Public ReadOnly Property ConductorArray() As Primitives.ConductorOM()
+    Public ReadOnly Property ConductorArray() As Primitives.ConductorOM() Implements Primitives.CircuitOM.ConductorArray
         Get
             Return _conductor
         End Get

@@ -27,7 +27,7 @@ Namespace Elements
     Public visibility As Integer
     <NonSerialized> <Security.SecurityCritical> Public FirstCallback As BaseOM._pCallback
     <NonSerialized> <Security.SecurityCritical> Public SecondCallback As BaseOM._pCallback
-    Sub _clear_undo_history()
+    Sub _clear_undo_history() Implements ElectricalOMCommon.Undo.IUndoHistoryOwner._clear_undo_history
         If _undo_history IsNot Nothing Then
             _undo_history.ClearAll()
         End If
@@ -127,7 +127,7 @@ Namespace Elements
     ''' <summary>
     ''' Returns Nothing when there is no graphic.
     ''' </summary>
-    Public Overridable Property Layer(Optional _post_op As Boolean = False) As MiviTro.Professional.vdPrimaries.vdLayer Implements BaseOM.Layer, Primitives.BaseOM.Layer
+    Public Overridable Property Layer(Optional _post_op As Boolean = False) As MiviTro.Professional.vdPrimaries.vdLayer Implements BaseOM.Layer
         Get
             If Graphic IsNot Nothing Then
                 If Graphic.Layer Is Nothing Then
@@ -344,7 +344,7 @@ Namespace Elements
             Graphic.Displacement = value
         End Set
     End Property
-    Public Overridable Property Internal As Object
+    Public Overridable Property Internal As Object Implements BaseOM.Internal
         Get
             Return Graphic
         End Get
@@ -559,7 +559,7 @@ Namespace Elements
     End Function
 
 
-    Private Function _add_undo_item1(_item As IUndoRedo) As Object Implements BaseOM._add_undo_item
+    Private Function _add_undo_item1(_item As IUndoRedo) As Object
         Return _add_undo_item(_item)
     End Function
 

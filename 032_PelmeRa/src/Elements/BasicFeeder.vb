@@ -383,13 +383,13 @@ Namespace Elements
             _handle_db_label_adjustments()
         End Sub
 
-        Public Event NodeAdded(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeAdded, Primitives.FeederOM.NodeAdded
+        Public Event NodeAdded(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeAdded
 
-        Public Event NodeRemoved(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeRemoved, Primitives.FeederOM.NodeRemoved
+        Public Event NodeRemoved(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeRemoved
 
-        Public Event NodeRemovedNoDisposal(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeRemovedNoDisposal, Primitives.FeederOM.NodeRemovedNoDisposal
+        Public Event NodeRemovedNoDisposal(ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeRemovedNoDisposal
 
-        Public Event NodeInserted(ByVal idx As Integer, ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeInserted, Primitives.FeederOM.NodeInserted
+        Public Event NodeInserted(ByVal idx As Integer, ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements FeederOM.NodeInserted
 
         Public Event NodeRemovedAt(ByVal idx As Integer) Implements FeederOM.NodeRemovedAt
 

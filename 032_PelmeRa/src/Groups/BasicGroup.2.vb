@@ -434,7 +434,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
     End Sub
 
     Public Sub _add_group_coord_below(Optional ByRef visited As List(Of Object) = Nothing) _
-        Implements CircuitOM._add_group_coord_below, Primitives.GroupOM._add_group_coord_below
+ Implements Primitives.GroupOM._add_group_coord_below
 
         If visited Is Nothing Then visited = New List(Of Object)
         If visited.Contains(Me) Then Return
@@ -655,7 +655,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
         End Set
     End Property
 
-    Public Property Group As LayoutOM
+    Public Property Group As LayoutOM Implements CircuitOM.Group
         Get
             Return _parent
         End Get

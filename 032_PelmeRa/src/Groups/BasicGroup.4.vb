@@ -206,23 +206,23 @@ Namespace Groups
         ''' L3/Tpp3. For example, way 19 gives remainder 1, which is L2 for a single-phase node. The
         ''' node is read late-bound through Object to reach its type member.
         ''' </summary>
-        Protected Overridable Function _find_phase_from_index(node As Tree.TreeNode, idx As UInteger) As Elements.Phase
+        Protected Overridable Function _find_phase_from_index(node As Tree.TreeNode, idx As UInteger) As ElectricalOMCommon.Elements.Phase
             Dim _node As Object = node
             If idx Mod 3 = 0 Then
                 If _node.type = Electrical.TypeMeasurement.SingleP Then
-                    Return Elements.Phase.L1
+                    Return ElectricalOMCommon.Elements.Phase.L1
                 End If
-                Return Elements.Phase.Tpp1
+                Return ElectricalOMCommon.Elements.Phase.Tpp1
             ElseIf idx Mod 3 = 1 Then
                 If _node.type = Electrical.TypeMeasurement.SingleP Then
-                    Return Elements.Phase.L2
+                    Return ElectricalOMCommon.Elements.Phase.L2
                 End If
-                Return Elements.Phase.Tpp2
+                Return ElectricalOMCommon.Elements.Phase.Tpp2
             Else
                 If _node.type = Electrical.TypeMeasurement.SingleP Then
-                    Return Elements.Phase.L3
+                    Return ElectricalOMCommon.Elements.Phase.L3
                 End If
-                Return Elements.Phase.Tpp3
+                Return ElectricalOMCommon.Elements.Phase.Tpp3
             End If
         End Function
         Public ReadOnly Property EnumerateGroupItems As IEnumerator
@@ -233,17 +233,17 @@ Namespace Groups
         ''' <summary>
         ''' Only L1, L2 and L3 count as single-phase. The Tpp phases make this False.
         ''' </summary>
-        Public Function _single_ph() As Boolean Implements CircuitOM._single_ph, Primitives.GroupOM._single_ph
-            Return Phase = Elements.Phase.L1 Or Phase = Elements.Phase.L2 Or Phase = Elements.Phase.L3
+        Public Function _single_ph() As Boolean Implements Primitives.GroupOM._single_ph
+            Return Phase = ElectricalOMCommon.Elements.Phase.L1 Or Phase = ElectricalOMCommon.Elements.Phase.L2 Or Phase = ElectricalOMCommon.Elements.Phase.L3
         End Function
         Public Overridable Function Incomer() As VDFTypes.Conductor Implements CircuitOM.Incomer
             Return Source.Incomer
         End Function
-        Public Property Phase As Elements.Phase Implements CircuitOM.Phase
+        Public Property Phase As ElectricalOMCommon.Elements.Phase Implements CircuitOM.Phase
             Get
                 Return CInt(Source.Phase)
             End Get
-            Set(ByVal value As Elements.Phase)
+            Set(ByVal value As ElectricalOMCommon.Elements.Phase)
                 ' _check_undo is called before every change to the source in this class, ahead of
                 ' the write itself.
                 _check_undo()
@@ -301,7 +301,7 @@ Namespace Groups
             End Set
         End Property
 
-        Public Overridable ReadOnly Property ConductorArray() As ConductorOM()
+        Public Overridable ReadOnly Property ConductorArray() As ConductorOM() Implements CircuitOM.ConductorArray
             Get
                 Return Source.ConductorArray
             End Get
@@ -378,7 +378,7 @@ Namespace Groups
             End If
         End Sub
 
-        Public Overridable Sub RaiseDrawConductor() Implements GroupOM.RaiseDrawConductor, Primitives.CircuitOM.RaiseDrawConductor
+        Public Overridable Sub RaiseDrawConductor() Implements Primitives.CircuitOM.RaiseDrawConductor
             If _condition_to_raise_draw_conductor() Then
                 _RaiseDrawConductor()
             End If
@@ -409,7 +409,7 @@ Namespace Groups
         ''' While layout is disabled the request is not dropped. It is recorded in
         ''' NeedsRaiseNeedLayout instead.
         ''' </summary>
-        Public Overridable Sub RaiseNeedLayout() Implements GroupOM.RaiseNeedLayout, Primitives.CircuitOM.RaiseNeedLayout
+        Public Overridable Sub RaiseNeedLayout() Implements Primitives.CircuitOM.RaiseNeedLayout
             Dim eff = _effective_group()
             If eff IsNot Nothing AndAlso eff.Layer Is Layer AndAlso Not _no_need_layout Then
                 eff._SendForLayout(Me)

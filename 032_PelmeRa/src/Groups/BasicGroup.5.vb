@@ -390,7 +390,7 @@ Namespace Groups
             _source.ForceInternalLayer(_new_layer)
         End Sub
 
-        Public Overridable Property Layer(Optional ByVal _post_op As Boolean = False) As vdLayer Implements BaseOM.Layer, Primitives.BaseOM.Layer
+        Public Overridable Property Layer(Optional ByVal _post_op As Boolean = False) As vdLayer Implements BaseOM.Layer
             Get
                 Return CType(Source.Layer, vdLayer)
             End Get
@@ -630,7 +630,7 @@ Namespace Groups
             End If
         End Sub
 
-        Public Property Copying As Boolean
+        Public Property Copying As Boolean Implements GroupOM.Copying
             Get
                 Return _copying
             End Get
@@ -728,7 +728,7 @@ Namespace Groups
             End Set
         End Property
 
-        Public Property RetainOrientation As Boolean
+        Public Property RetainOrientation As Boolean Implements CircuitOM.RetainOrientation
             Get
                 Return CBool(Source.RetainOrientation)
             End Get

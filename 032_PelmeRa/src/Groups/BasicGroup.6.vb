@@ -46,7 +46,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
             Me.Source.NoRegrow = value
         End Set
     End Property
-    Public Property NoLayoutDependents As Boolean
+    Public Property NoLayoutDependents As Boolean Implements CircuitOM.NoLayoutDependents
         ''' <summary>
         ''' See the base class for more information
         ''' </summary>
@@ -122,7 +122,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
             Me.Source.ContactDevices = value
         End Set
     End Property
-    Public Property Devices As LinkedList(Of BaseShape)()
+    Public Property Devices As LinkedList(Of BaseShape)() Implements CircuitOM.Devices
         Get
             Return Me.Source.Devices
         End Get
@@ -130,7 +130,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
             Me.Source.Devices = value
         End Set
     End Property
-    Public Property ExternalDevices As LinkedList(Of BaseShape)
+    Public Property ExternalDevices As LinkedList(Of BaseShape) Implements CircuitOM.ExternalDevices
         Get
             Return Me.Source.ExternalDevices
         End Get
@@ -697,7 +697,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     Protected Sub _update_leveled_shapes_to_vdgroup_internal(ByVal _circuit As CircuitOM,
                                                              ByVal _levels As Dictionary(Of LowerLeveledFeeder, LowerLeveledFeeder))
     End Sub
-    Public Overridable Sub _update_shape_to_vdgroup(ByVal _circuit As CircuitOM) Implements CircuitOM._update_shape_to_vdgroup, Primitives.GroupOM._update_shape_to_vdgroup
+    Public Overridable Sub _update_shape_to_vdgroup(ByVal _circuit As CircuitOM) Implements Primitives.GroupOM._update_shape_to_vdgroup
         ' The notification climbs the parent chain first, so the topmost layout handles it before
         ' this group's own hook, which does nothing at this level.
         If Me._parent IsNot Nothing Then Me._parent._update_shape_to_vdgroup(_circuit)

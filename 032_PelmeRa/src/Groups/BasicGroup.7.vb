@@ -211,7 +211,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         End If
     End Function
 
-    Public Overridable Function _downstream_for_layer_transfer(_circuit As CircuitOM, _begun_dispose As Boolean, ByRef visited As List(Of CircuitOM)) As Boolean Implements CircuitOM._downstream_for_layer_transfer, Primitives.GroupOM._downstream_for_layer_transfer
+    Public Overridable Function _downstream_for_layer_transfer(_circuit As CircuitOM, _begun_dispose As Boolean, ByRef visited As List(Of CircuitOM)) As Boolean Implements Primitives.GroupOM._downstream_for_layer_transfer
         ' The visited list is shared ByRef across the whole walk, so a group reached twice returns
         ' False instead of looping through cyclic links.
         If visited.Contains(Me) Then Return False
@@ -257,7 +257,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         Return result
     End Function
 
-    Public Overridable Function _upstream_groups() As OrderedSet(Of GroupOM) Implements CircuitOM._upstream_groups, Primitives.GroupOM._upstream_groups
+    Public Overridable Function _upstream_groups() As OrderedSet(Of GroupOM) Implements Primitives.GroupOM._upstream_groups
         Dim result As New OrderedSet(Of GroupOM)
 
         ' A re-entrant call gets an empty set rather than recursing.
@@ -348,12 +348,12 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
 #End Region
 
 #Region "undo redo actions id update"
-    Public Sub _update_actions_id_for_redo(actions_id As UInt64) Implements ElectricalOMCommon.Undo.IUndoHistoryOwner._update_actions_id_for_redo
+    Public Sub _update_actions_id_for_redo(actions_id As UInt64) Implements ElectricalOMCommon.Undo.IUndoRedo._update_actions_id_for_redo
         ' CType raises InvalidCastException if the history is not a BasicUndoHistory.
         CType(_undo_history, ElectricalOMCommon.Undo.BasicUndoHistory)._update_actions_id_for_redo(actions_id)
     End Sub
 
-    Public Sub _update_actions_id_for_undo(actions_id As UInt64) Implements ElectricalOMCommon.Undo.IUndoHistoryOwner._update_actions_id_for_undo
+    Public Sub _update_actions_id_for_undo(actions_id As UInt64) Implements ElectricalOMCommon.Undo.IUndoRedo._update_actions_id_for_undo
         CType(_undo_history, ElectricalOMCommon.Undo.BasicUndoHistory)._update_actions_id_for_undo(actions_id)
     End Sub
 #End Region

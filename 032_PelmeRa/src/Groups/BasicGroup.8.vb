@@ -253,7 +253,7 @@ Namespace Groups
                 Return False
             End If
         End Function
-        Protected Function _add_undo_item(_item As IUndoRedo) As Object Implements BaseOM._add_undo_item, Primitives.BaseOM._add_undo_item
+        Protected Function _add_undo_item(_item As IUndoRedo) As Object Implements BaseOM._add_undo_item
             ' The tree view is read without a Nothing check; callers reach this only after
             ' _begin_undo has returned True.
             _obtain_tree_view()._RaiseNeedsUndoObject(Me)

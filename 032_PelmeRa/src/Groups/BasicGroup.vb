@@ -27,7 +27,7 @@ Namespace Groups
 #Region "Fields"
 
         Protected _parent As LayoutOM
-        Private WithEvents _source As SourceType
+        Protected Friend WithEvents _source As SourceType
         Public _source_kind As String
         Protected _copying As Boolean
         Protected _rearrangement As Boolean
@@ -78,7 +78,7 @@ Namespace Groups
         Protected _collecting_entities As Boolean
         Private _going_downstream As Boolean
         Private _going_downstream_for_layer_transfer As Boolean
-        Private _getting_upstream_groups As Boolean
+        Protected Friend _getting_upstream_groups As Boolean
         Protected PendingSearch As Boolean
         Protected _searching_for_downstream_layer As Boolean
 
@@ -92,7 +92,7 @@ Namespace Groups
 
 #Region "Show Copy Report"
 
-        Public Sub _clear_undo_history()
+        Public Sub _clear_undo_history() Implements ElectricalOMCommon.Undo.IUndoHistoryOwner._clear_undo_history
 
             ' The history is not serialized, so it can be Nothing here; clearing is then skipped.
             If _undo_history IsNot Nothing Then
@@ -143,7 +143,7 @@ Namespace Groups
 
         Private _small3ph As Boolean
 
-        Public Property Small3ph() As Boolean
+        Public Property Small3ph() As Boolean Implements GroupOM.Small3ph
 
             Get
                 ' The stored flag is kept whatever the phase, but it reads as True only for

@@ -416,7 +416,7 @@ Namespace Groups
             End If
         End Function
 
-        Public Overridable Sub _add_to_layers_dictionary(ByVal _root_container As RootContainer, ByVal _layer As vdLayer) Implements CircuitOM._add_to_layers_dictionary, Primitives.CircuitOM._add_to_layers_dictionary
+        Public Overridable Sub _add_to_layers_dictionary(ByVal _root_container As RootContainer, ByVal _layer As vdLayer) Implements CircuitOM._add_to_layers_dictionary
             _root_container._add_to_layers_dictionary(Me, _layer)
         End Sub
 
@@ -503,7 +503,7 @@ Namespace Groups
             Return Nothing
         End Function
 
-        Public Function _get_custom_way_label_from_node(ByVal node As element) As String Implements GroupOM._get_custom_way_label_from_node, Primitives.GroupOM._get_custom_way_label_from_node
+        Public Function _get_custom_way_label_from_node(ByVal node As element) As String Implements GroupOM._get_custom_way_label_from_node
             ' Internal must be a CustomFeeder; this cast sits outside the Try, so any other figure
             ' throws instead of returning Nothing.
             Dim _vdf As CustomFeeder = DirectCast(Me.Internal, CustomFeeder)

@@ -13,9 +13,9 @@ Namespace Groups
         Inherits BasicContainer(Of T)
         Implements IEnumerable(Of T)
         ' State used across this class's files and declared in none of them.
-        Protected _count As Integer
-        Protected _modules As T()
-        Protected _store As T()
+        Protected Friend _count As Integer
+        Protected Friend _modules As T()
+        Protected Friend _store As T()
 
 
         ''' <summary>

@@ -13,7 +13,7 @@ Partial Public Class ContainerN(Of T As {Class, Primitives.CircuitOM}, Container
         Next
     End Sub
 
-    Protected _containers As New List(Of ContainerType)
+    Protected Friend _containers As New List(Of ContainerType)
     Public Sub Initialize()
 
     End Sub

@@ -150,7 +150,7 @@ Namespace Groups
         '
         Public Overrides Sub ClearSlot(idx As UInteger)
             If _store(idx) IsNot Nothing Then
-                Dim phase As Elements.Phase = _store(idx).Phase
+                Dim phase As ElectricalOMCommon.Elements.Phase = _store(idx).Phase
                 Me._modules(idx) = Nothing
                 _store(idx) = Nothing
                 _remove_occupied(idx, phase)

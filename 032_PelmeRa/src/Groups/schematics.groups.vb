@@ -253,7 +253,7 @@ Namespace Groups
                 End If
             Next
         End Sub
-        Public Overridable Sub _reorientation(ByVal M As Matrix, ByRef items As List(Of vdFigure)) Implements CircuitOM._reorientation, Primitives.CircuitOM._reorientation
+        Public Overridable Sub _reorientation(ByVal M As Matrix, ByRef items As List(Of vdFigure)) Implements CircuitOM._reorientation
             _check_undo_ecs_matrix()
             Me._obtain_root_container()
             Dim at As CircuitOM

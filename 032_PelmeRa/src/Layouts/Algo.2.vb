@@ -8,6 +8,10 @@ Imports MiviTro.Geometry
 Namespace Layouts
     Partial Public Class Algo
 
+        ''' <summary>The layouts reach the engine's shared layout steps under this short name.</summary>
+        Public Class _mgl(Of T1 As {New, Relative}, T2 As {New, Cumulative}) : Inherits LayoutEngine(Of T1, T2)
+        End Class
+
         Partial Public Class LayoutEngine(Of T1 As {New, Relative}, T2 As {New, Cumulative})
 
             ''' <summary>

@@ -71,7 +71,7 @@ Namespace Layouts
         ''' Going through the _acting_extension setter records an undo step whenever the value
         ''' really changes.
         ''' </summary>
-        Protected Overridable Sub _apply_fields_normal_layout() Implements ExtensionBoardOM._apply_fields_normal_layout, Primitives.ExtensionBoardOM._apply_fields_normal_layout
+        Protected Overridable Sub _apply_fields_normal_layout() Implements ExtensionBoardOM._apply_fields_normal_layout
 
             Me.__force_normal_layout = True
             Me._acting_extension = False

@@ -39,7 +39,7 @@ Namespace Layouts
         ''' The interface call is routed through the overridable method, so subclass overrides also
         ''' apply here.
         ''' </summary>
-        Private Sub _apply_fields_normal_layout_All() Implements ExtensionBoardOM._apply_fields_normal_layout
+        Private Sub _apply_fields_normal_layout_All()
             _apply_fields_normal_layout()
         End Sub
 

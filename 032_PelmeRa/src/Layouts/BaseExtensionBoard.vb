@@ -106,7 +106,7 @@ Namespace Layouts
         ''' manager and its from-index. If Me does not act as an extension, _supply is Me and _index
         ''' and _eside are left unchanged. Callers read the ByRef results, not the return value.
         ''' </summary>
-        Protected Function _upstream_index(ByRef _supply As LayoutOM, ByRef _index As UInt32, ByRef _eside As FeederSide) As UInt32 Implements ExtensionBoardOM._upstream_index, Primitives.ExtensionBoardOM._upstream_index
+        Protected Function _upstream_index(ByRef _supply As LayoutOM, ByRef _index As UInt32, ByRef _eside As FeederSide) As UInt32 Implements ExtensionBoardOM._upstream_index
             Dim _layout As LayoutOM = Me
             Do While _layout._acting_extension = True
                 Dim _circuit = CType(_layout, CircuitOM)

@@ -237,6 +237,16 @@ Namespace Layouts
         ''' A node that already carries a circuit is reused, unless CheckSpareIssue refuses it.
         ''' Otherwise a circuit is built according to the node's type name.
         ''' </summary>
+        ''' <summary>The circuit takes the phase its tree node stands on.</summary>
+        Protected Overridable Sub _apply_phase(ByVal _circuit As Primitives.CircuitOM, ByVal node As ElectricalOMCommon.Tree.TreeNode)
+            _circuit.Phase = ElectricalOMCommon.element._find_phase(node)
+        End Sub
+
+        Protected Sub _join_node_with_circuit_and_apply_phase(ByVal _circuit As Primitives.CircuitOM, ByVal node As ElectricalOMCommon.Tree.TreeNode)
+            _join_node_with_circuit(_circuit, node)
+            _apply_phase(_circuit, node)
+        End Sub
+
         Public Overridable Sub _AddNode(node As Tree.TreeNode) Implements Primitives.LayoutOM._AddNode
             Dim root = _obtain_root_container()
             ' This is the text after the last dot of the full type name. Only "element" and

@@ -191,7 +191,7 @@ Namespace Layouts
 
 
 #Region ":---Default padding"
-        Protected Overridable Sub _default_padding() Implements LayoutOM._default_padding, Primitives.LayoutOM._default_padding
+        Protected Overridable Sub _default_padding() Implements LayoutOM._default_padding
             _default_padding_internal()
             ' Overrides of the internal defaults change the way and breadth values, but pX and pY
             ' are always reset to 5.5 here.

@@ -64,7 +64,7 @@ Namespace Layouts
         ''' (Like the catch in switchboards). It will effectively tether
         ''' the normal distribution circuits that should be otherwise untethered.
         ''' </summary>
-        Protected Overridable Sub _tether_distribution_circuits() Implements LayoutOM._tether_distribution_circuits, Primitives.LayoutOM._tether_distribution_circuits
+        Protected Overridable Sub _tether_distribution_circuits() Implements LayoutOM._tether_distribution_circuits
             ' This guard stops re-entry while nested layouts and switchboards call back into
             ' tethering.
             If Not _tethering_distribution_circuits Then
@@ -120,7 +120,7 @@ Namespace Layouts
         ''' In the current set up, it is just basically a converse transformation relatively to the previous one.
         ''' Also the switchboards will override this method with something more interesting.
         ''' </summary>
-        Protected Overridable Sub _untether_distribution_circuits(Optional ByVal _do_post_untether_op As Boolean = True) Implements LayoutOM._untether_distribution_circuits, Primitives.LayoutOM._untether_distribution_circuits
+        Protected Overridable Sub _untether_distribution_circuits(Optional ByVal _do_post_untether_op As Boolean = True) Implements LayoutOM._untether_distribution_circuits
             ' This guard stops re-entry during nested untethering.
             If Not _untethering_distribution_circuits Then
                 _untethering_distribution_circuits = True

@@ -42,17 +42,17 @@ Namespace Layouts
         End Sub
 
         ''' <summary>
-        ''' Here index is passed as the length to shift over, with no start index.
+        ''' Single-slot phases open one entry at index; other phases open a whole way.
         ''' </summary>
         Protected Sub _shift_up_by_phase(array As Array, index As UInt32, phase As ElectricalOMCommon.Elements.Phase)
             If phase = ElectricalOMCommon.Elements.Phase.none OrElse phase = ElectricalOMCommon.Elements.Phase.R OrElse phase = ElectricalOMCommon.Elements.Phase.S Then
-                Groups.Arrays._shift_array_down(array, index, Nothing)
+                Groups.Arrays._shift_array_up(array, index, Nothing)
             Else
-                Groups.Arrays._shift_ways_down(array, index, Nothing)
+                Groups.Arrays._shift_ways_up(array, index, Nothing)
             End If
         End Sub
 
-        Public Overridable Sub _add_conductors_below_internal(_box As MiviTro.Geometry.Box) Implements LayoutOM._add_conductors_below_internal, Primitives.LayoutOM._add_conductors_below_internal
+        Public Overridable Sub _add_conductors_below_internal(_box As MiviTro.Geometry.Box) Implements LayoutOM._add_conductors_below_internal
             For Each cnd As Object In ConductorArray
                 If cnd Is Nothing Then Continue For
                 Algo._add_conductor_internal(cnd, _box)
@@ -64,7 +64,7 @@ Namespace Layouts
         ''' central, or that is in manual mode, is left out together with every group below it.
         ''' Nothing is collected without a root container.
         ''' </summary>
-        Public Overridable Sub _add_conductors_below(_box As MiviTro.Geometry.Box) Implements LayoutOM._add_conductors_below, Primitives.LayoutOM._add_conductors_below
+        Public Overridable Sub _add_conductors_below(_box As MiviTro.Geometry.Box) Implements LayoutOM._add_conductors_below
             Dim rootContainer = _obtain_root_container()
             If rootContainer IsNot Nothing Then
                 Dim L = rootContainer._below_groups_restricted(Me)

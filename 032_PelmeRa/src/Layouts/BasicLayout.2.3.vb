@@ -253,7 +253,7 @@ Namespace Layouts
             End If
             who.LayoutDependentReceiver(_rel)
         End Sub
-        Private Sub LayoutOM_layout_dependents() Implements LayoutOM._layout_dependents
+        Private Sub LayoutOM_layout_dependents()
             Me._layout_dependents()
         End Sub
     End Class

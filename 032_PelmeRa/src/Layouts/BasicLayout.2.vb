@@ -96,7 +96,7 @@ Namespace Layouts
             fpX = 1.5
             fpY = 1.5 'default padding
         End Sub
-        Private Sub LayoutOM_default_padding() Implements LayoutOM._default_padding
+        Private Sub LayoutOM_default_padding()
             _default_padding()
         End Sub
 

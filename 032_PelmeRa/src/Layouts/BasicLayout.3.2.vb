@@ -124,7 +124,7 @@ Namespace Layouts
 
         End Function
 
-        Private Property pX1 As Double Implements LayoutOM.pX
+        Private Property pX1 As Double
             Get
                 Return Me.pX
             End Get
@@ -143,7 +143,7 @@ Namespace Layouts
             End Set
         End Property
 
-        Private Property pY1 As Double Implements LayoutOM.pY
+        Private Property pY1 As Double
             Get
                 Return Me.pY
             End Get

@@ -22,7 +22,7 @@ Namespace Layouts
         '---------------------------------------------
 #Region "properties for pivot calculation"
 
-        Private Property pX As Double Implements LayoutOM.pX, Primitives.LayoutOM.pX
+        Protected Friend Property pX As Double Implements LayoutOM.pX
             Get
                 Return _pX
             End Get
@@ -34,7 +34,7 @@ Namespace Layouts
             End Set
         End Property
 
-        Private Property pY As Double Implements LayoutOM.pY, Primitives.LayoutOM.pY
+        Protected Friend Property pY As Double Implements LayoutOM.pY
             Get
                 Return _pY
             End Get

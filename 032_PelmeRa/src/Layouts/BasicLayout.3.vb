@@ -31,7 +31,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, New, Feede
 #Region "Layout Dependent Determinations"
 
 
-  Protected Overridable Sub _layout_dependents() Implements LayoutOM._layout_dependents, Primitives.LayoutOM._layout_dependents
+  Protected Overridable Sub _layout_dependents() Implements LayoutOM._layout_dependents
    Dim kc As CircuitOM
    For i As Integer = 0 To Atoms.Length - 1
     kc = _circuit(i)

@@ -28,7 +28,7 @@ Namespace Layouts
         Protected Function _check_move_above(_from_function As Object, _drop_node As element, _target_node As element,
                                              ByRef _target_node_circuit_index As Integer, ByRef _drop_node_circuit_index As Integer, ByRef _future_drop_node_circuit_index As Integer,
                                              ByRef _step_size As Integer, _atoms As BasicContainer(Of CircuitOM), _managed_switchboards As BasicContainer(Of CircuitOM), _all_switchboards As BasicContainer(Of CircuitOM),
-                                             Optional spare_index As Integer = -1) As Boolean Implements LayoutOM._check_move_above, Primitives.LayoutOM._check_move_above
+                                             Optional spare_index As Integer = -1) As Boolean Implements LayoutOM._check_move_above
             Dim _drop_node_circuit As CircuitOM = CType(_drop_node.ExtendedTag, CircuitOM)
             Dim _target_node_circuit = CType(_target_node.ExtendedTag, CircuitOM)
 

@@ -123,7 +123,7 @@ Namespace Layouts
         Protected Function _check_move_below(ByVal _from_function As Object, _
                                      ByVal _drop_node As element, ByVal _target_node As element, _
                                      ByRef _target_node_circuit_index As Integer, ByRef _drop_node_circuit_index As Integer, ByRef _future_drop_node_circuit_index As Integer, ByRef _step_size As Integer, _
-                                      ByVal _atoms As BasicContainer(Of CircuitOM), ByVal _managed_switchboards As BasicContainer(Of CircuitOM), ByVal _all_switchboards As BasicContainer(Of CircuitOM), Optional ByVal spare_index As Integer = -1) As Boolean Implements LayoutOM._check_move_below, Primitives.LayoutOM._check_move_below
+                                      ByVal _atoms As BasicContainer(Of CircuitOM), ByVal _managed_switchboards As BasicContainer(Of CircuitOM), ByVal _all_switchboards As BasicContainer(Of CircuitOM), Optional ByVal spare_index As Integer = -1) As Boolean Implements LayoutOM._check_move_below
 
             Dim _single_phase As Boolean
             Dim _phase As Phase

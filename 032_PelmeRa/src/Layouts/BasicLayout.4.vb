@@ -64,7 +64,7 @@ Namespace Layouts
         ''' <summary>
         ''' Replaces the whole padding dictionary, with undo recorded first.
         ''' </summary>
-        Public Overridable Sub _copy_from_conductor_paddings(ByVal _circuit As Primitives.LayoutOM, ByVal _old_ecs As MiviTro.Geometry.Matrix, ByVal _new_ecs As MiviTro.Geometry.Matrix) Implements Primitives.LayoutOM._copy_from_conductor_paddings, Primitives.LayoutOM._copy_from_conductor_paddings
+        Public Overridable Sub _copy_from_conductor_paddings(ByVal _circuit As Primitives.LayoutOM, ByVal _old_ecs As MiviTro.Geometry.Matrix, ByVal _new_ecs As MiviTro.Geometry.Matrix) Implements Primitives.LayoutOM._copy_from_conductor_paddings
             Me._check_undo()
             Me._conductor_padding = _circuit._copy_conductor_padding_dictionary()
         End Sub
@@ -337,7 +337,7 @@ Namespace Layouts
         ''' When layout is suppressed, the pending flag is set so that a later initial send runs a
         ''' full pass.
         ''' </summary>
-        Public Overridable Sub _RunLayout(Optional ByVal _final_circuits As Boolean = True) Implements Primitives.LayoutOM._RunLayout, Primitives.LayoutOM._RunLayout
+        Public Overridable Sub _RunLayout(Optional ByVal _final_circuits As Boolean = True) Implements Primitives.LayoutOM._RunLayout
             If Not Me._no_layout AndAlso Me._obtain_root_container() IsNot Nothing AndAlso Not Me._obtain_root_container.NoLayout Then
                 Me.RunLayoutPass(_final_circuits)
                 Me.NeedsLayout = False
@@ -346,14 +346,14 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Overridable Sub HandleAdjustment(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) Implements Primitives.LayoutOM.HandleAdjustment, Primitives.LayoutOM.HandleAdjustment
+        Public Overridable Sub HandleAdjustment(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) Implements Primitives.LayoutOM.HandleAdjustment
             If Not Me._no_layout And Not Me._obtain_root_container.NoLayout Then
                 Me._HandleAdjustment(_side)
                 Me._clean_up()
             End If
         End Sub
 
-        Public Overridable Sub HandleAdjustmentDistributionCircuits(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) Implements Primitives.LayoutOM.HandleAdjustmentDistributionCircuits, Primitives.LayoutOM.HandleAdjustmentDistributionCircuits
+        Public Overridable Sub HandleAdjustmentDistributionCircuits(Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) Implements Primitives.LayoutOM.HandleAdjustmentDistributionCircuits
             If Not Me._no_layout And Not Me._obtain_root_container.NoLayout Then
                 Me._HandleAdjustmentDistributionCircuits(_side)
                 Me._clean_up()

@@ -206,7 +206,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         Return _pre_shift_check(_f, _start_index, _stop_index, _step, _all_switchboards, _treated_circuit)
     End Function
 
-    Private Sub _pre_shift_op2(ByRef _to_function As Object, ByRef _from_function As Object, ByRef _feeder As Object, ByRef _feeder_clone As Object, ByRef _atoms As BasicContainer(Of CircuitOM), ByRef _managed_switchboards As BasicContainer(Of CircuitOM), ByRef _all_switchboards As BasicContainer(Of CircuitOM)) Implements LayoutOM._pre_shift_op
+    Private Sub _pre_shift_op2(ByRef _to_function As Object, ByRef _from_function As Object, ByRef _feeder As Object, ByRef _feeder_clone As Object, ByRef _atoms As BasicContainer(Of CircuitOM), ByRef _managed_switchboards As BasicContainer(Of CircuitOM), ByRef _all_switchboards As BasicContainer(Of CircuitOM))
         _pre_shift_op(_to_function, _from_function, _feeder, _feeder_clone, _atoms, _managed_switchboards, _all_switchboards)
     End Sub
 

@@ -195,7 +195,7 @@ Namespace Layouts
             _ways_visibility_from_container(_atoms, _managed_switchboards, _all_switchboards)
         End Sub
 
-        Protected Overridable Sub _pre_shift_op(ByRef _to_function As Object, ByRef _from_function As Object, ByRef _feeder As Object, ByRef _feeder_clone As Object, ByRef _atoms As BasicContainer(Of CircuitOM), ByRef _managed_switchboards As BasicContainer(Of CircuitOM), ByRef _all_switchboards As BasicContainer(Of CircuitOM)) Implements LayoutOM._pre_shift_op, Primitives.LayoutOM._pre_shift_op
+        Protected Overridable Sub _pre_shift_op(ByRef _to_function As Object, ByRef _from_function As Object, ByRef _feeder As Object, ByRef _feeder_clone As Object, ByRef _atoms As BasicContainer(Of CircuitOM), ByRef _managed_switchboards As BasicContainer(Of CircuitOM), ByRef _all_switchboards As BasicContainer(Of CircuitOM)) Implements LayoutOM._pre_shift_op
             _to_function = New IndexFunction(Of Integer, Integer)(AddressOf _to_index)
             _from_function = New IndexFunction(Of Integer, Integer)(AddressOf _from_index)
 

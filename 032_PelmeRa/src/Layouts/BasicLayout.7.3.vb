@@ -305,7 +305,7 @@ Namespace Layouts
         ''' Changes propagate upward only to a parent on the same layer, and nothing happens while
         ''' _no_layout_handler_after is set.
         ''' </summary>
-        Public Overridable Sub AfterModification() Implements Primitives.LayoutOM.AfterModification, Primitives.LayoutOM.AfterModification
+        Public Overridable Sub AfterModification() Implements Primitives.LayoutOM.AfterModification
             If (Not Me._no_layout_handler_after) Then
                 Me.Update()
                 If (_parent IsNot Nothing) Then
@@ -326,7 +326,7 @@ Namespace Layouts
             End If
 
         End Sub
-        Public Sub _notify_other_pages() Implements Primitives.LayoutOM._notify_other_pages, Primitives.LayoutOM._notify_other_pages
+        Public Sub _notify_other_pages() Implements Primitives.LayoutOM._notify_other_pages
             Dim _root As RootContainer = Me._obtain_root_container
             For _index As Integer = 0 To Me.Atoms.Length - 1
                 Dim _circuit As CircuitOM = Me._circuit_extended(_index, False)

@@ -40,7 +40,7 @@ Namespace Layouts
         ''' point. Switchboards held in Atoms and untethered layouts are skipped. Conductors are
         ''' drawn last unless drawing is suppressed.
         ''' </summary>
-        Public Sub Layout(x As Double, y As Double) Implements LayoutOM.Layout, Primitives.LayoutOM.Layout
+        Public Sub Layout(x As Double, y As Double) Implements LayoutOM.Layout
             Dim _p = New gPoint(x, y)
             For Each _circuit In Atoms.Where(Function(_c) Not TypeOf (_c) Is SwitchBoardOM AndAlso (TryCast(_c, LayoutOM) Is Nothing OrElse Not TryCast(_c, LayoutOM).Untethered))
                 _layout_internal(_circuit, _p)

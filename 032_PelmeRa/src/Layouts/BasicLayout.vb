@@ -14,7 +14,7 @@ Namespace Layouts
 	    ' State used across this class's files and declared in none of them.
 	    Private __bypass_repositioning As Boolean
 	    Private _compacted_mode As Boolean
-	    Private _conductor_padding As DictionaryImplementation(Of PaddingKey, gPoint)
+	    Protected Friend _conductor_padding As DictionaryImplementation(Of PaddingKey, gPoint)
 	    Private _drawing_conductors_manual_mode As Boolean
 	    Private _ff As _LayoutFinalCircuit
 	    Private _fi As _LayoutFinalCircuitAt
@@ -30,7 +30,7 @@ Namespace Layouts
 	    Protected _presentation_mode As Boolean
 	    Protected _straight_layout As Boolean
 	    Private _TransparentMode As Boolean
-	    Private _undergoing_reorientation As Boolean
+	    Protected Friend _undergoing_reorientation As Boolean
 	    Protected _way_width As Double
 	    Protected fpX As Double
 	    Protected fpY As Double
@@ -99,11 +99,11 @@ Namespace Layouts
 			Return _acceptable_number_of_levels_internal(Me.Atoms.Length, _number_of_levels, Me._number)
 		End Function
 
-		Private Sub _tether_distribution_circuits_op() Implements LayoutOM._tether_distribution_circuits
+		Private Sub _tether_distribution_circuits_op()
 			_tether_distribution_circuits()
 		End Sub
 
-		Private Sub _untether_distribution_circuits_with_check(Optional _do_post_untether_op As Boolean = True) Implements LayoutOM._untether_distribution_circuits
+		Private Sub _untether_distribution_circuits_with_check(Optional _do_post_untether_op As Boolean = True)
 			_untether_distribution_circuits(_do_post_untether_op)
 		End Sub
 
@@ -120,7 +120,7 @@ Namespace Layouts
 		End Sub
 
 
-		Public Overridable Function _allow_change_to_way(_element As ElectricalOMCommon.element) As Boolean Implements LayoutOM._allow_change_to_way, Primitives.LayoutOM._allow_change_to_way
+		Public Overridable Function _allow_change_to_way(_element As ElectricalOMCommon.element) As Boolean Implements LayoutOM._allow_change_to_way
 			Return True
 		End Function
 

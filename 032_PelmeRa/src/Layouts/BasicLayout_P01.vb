@@ -263,7 +263,7 @@ Namespace Layouts
                 _corrected_text = "Meter Tails" & vbCrLf & _main.CableSelectionMeterTail.Parallel & "x" & _main.CableSelectionMeterTail.S & "mm²"
             End If
             ' Three-phase layouts use a different meter-tail block from all other phases.
-            If Me.Phase = Elements.Phase.ThreePhases Then
+            If Me.Phase = ElectricalOMCommon.Elements.Phase.ThreePhases Then
                 _answer = New VDFTypes.PowerSource.SpecialDeviceFour("4C1ED2C23E68193AD45BA890", _corrected_text)
             Else
                 _answer = New VDFTypes.PowerSource.SpecialDeviceFour("585C70BAE1E05317C5120FA2", _corrected_text)

@@ -184,7 +184,7 @@ Namespace Layouts
             Return Internal._side_a_orientation()
         End Function
 
-        Protected Function _trunks_available_with_considering_circuits() As List(Of Primitives.TrunkOrientation) Implements Primitives.BusBarTrunkingSectionOM._trunks_available_with_considering_circuits, Primitives.BusBarTrunkingSectionOM._trunks_available_with_considering_circuits
+        Protected Function _trunks_available_with_considering_circuits() As List(Of Primitives.TrunkOrientation) Implements Primitives.BusBarTrunkingSectionOM._trunks_available_with_considering_circuits
             Dim _exclude As List(Of Primitives.TrunkOrientation) = _trunks_available_from_orientation(TrunkOrientation)
             Dim _step As UInteger
             Dim _trunk As Primitives.BusBarTrunkingSectionOM

@@ -66,7 +66,7 @@ Namespace Layouts
             Return
         End Sub
 
-        Protected Function _trunks_available() As List(Of TrunkOrientation) Implements TrunkingOM._trunks_available, Primitives.TrunkingOM._trunks_available
+        Protected Function _trunks_available() As List(Of TrunkOrientation) Implements TrunkingOM._trunks_available
             Dim _found_orientation As TrunkOrientation
             Dim _step As UInt32
             Dim _sec As BusBarTrunkingSectionOM
@@ -152,7 +152,7 @@ Namespace Layouts
             Return TrunkingHelpers._orientation_to_trunk_orientation(Me.Orientation)
         End Function
 
-        Public Sub _place_existing_trunk_tentatively(_gp As gPoint) Implements BusBarTrunkingSystemOM._place_existing_trunk_tentatively, Primitives.TrunkingLayout._place_existing_trunk_tentatively
+        Public Sub _place_existing_trunk_tentatively(_gp As gPoint) Implements Primitives.TrunkingLayout._place_existing_trunk_tentatively
             Me._check_undo()
 
             Dim _v = Me._trunks_available()

@@ -81,7 +81,7 @@ Namespace Layouts
 
         End Function
 
-        Private Function _trunks_available_2() As List(Of TrunkOrientation) Implements TrunkingOM._trunks_available
+        Private Function _trunks_available_2() As List(Of TrunkOrientation)
 
             Return Me._trunks_available()
 

@@ -297,7 +297,7 @@ Namespace Layouts
             Return _to_ret
         End Function
 
-        Private Function _obtain_atoms_extended1() As IEnumerable(Of Primitives.CircuitOM) Implements Primitives.ExtendableOM._obtain_atoms_extended
+        Private Function _obtain_atoms_extended1() As IEnumerable(Of Primitives.CircuitOM)
             Return _obtain_atoms_extended()
         End Function
 

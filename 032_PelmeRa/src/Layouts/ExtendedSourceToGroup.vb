@@ -174,10 +174,10 @@ Namespace Layouts
                 Return Me._total_number_of_modules_internal(Me.Atoms, Me.ManagedSwitchboards)
             End Get
         End Property
-        Protected Overridable Function _obtain_atoms_extended() As IEnumerable(Of CircuitOM) Implements ExtendableOM._obtain_atoms_extended, Primitives.ExtendableOM._obtain_atoms_extended
+        Protected Overridable Function _obtain_atoms_extended() As IEnumerable(Of CircuitOM) Implements ExtendableOM._obtain_atoms_extended
             Return Me._obtain_atoms_extended_internal(Me.Atoms, Me.ManagedSwitchboards)
         End Function
-        Private Function _obtain_atoms_extended_internal_implements() As IEnumerable(Of CircuitOM) Implements ExtendableOM._obtain_atoms_extended
+        Private Function _obtain_atoms_extended_internal_implements() As IEnumerable(Of CircuitOM)
             Return Me._obtain_atoms_extended()
         End Function
         ''' <summary>

@@ -491,7 +491,7 @@ Namespace Layouts
         ''' Keys are the current levels and values are their clones, so callers can map each old
         ''' level to its copy. Entries that are Nothing are skipped.
         ''' </summary>
-        Protected Function _clone_levels() As Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder) Implements LeveledOM._clone_levels, Primitives.LeveledOM._clone_levels
+        Protected Function _clone_levels() As Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder) Implements LeveledOM._clone_levels
             Dim out As New Dictionary(Of VDFTypes.LowerLeveledFeeder, VDFTypes.LowerLeveledFeeder)
             For Each _feeder As VDFTypes.LowerLeveledFeeder In _lower_levels
                 If (_feeder IsNot Nothing) Then
@@ -1020,7 +1020,7 @@ Namespace Layouts
         '----------------------------------------------------------------------------
         '<summary>Obtains atoms extended by level, included also the extensions for each atom</summary>
         '------------------------------------------------------------------------------
-        Protected Overridable Function _obtain_atoms_extended_by_level() As Dictionary(Of VDFTypes.MixedFeeder, IEnumerable(Of PelmeRa.Primitives.CircuitOM)) Implements LeveledOM._obtain_atoms_extended_by_level, Primitives.LeveledOM._obtain_atoms_extended_by_level
+        Protected Overridable Function _obtain_atoms_extended_by_level() As Dictionary(Of VDFTypes.MixedFeeder, IEnumerable(Of PelmeRa.Primitives.CircuitOM)) Implements LeveledOM._obtain_atoms_extended_by_level
             Return _obtain_atoms_extended_internal(Atoms, ManagedSwitchboards)
         End Function
 
@@ -1552,7 +1552,7 @@ Namespace Layouts
                                                       ByVal _side As VDFTypes.FeederSide,
                                                   ByVal _way As gPoint,
                                                   ByVal _terminal As gPoint,
-                                                  ByVal _group As CircuitOM) Implements LeveledOM._place_distribution_circuit_internal, Primitives.LeveledOM._place_distribution_circuit_internal
+                                                  ByVal _group As CircuitOM) Implements LeveledOM._place_distribution_circuit_internal
 
             _check_undo()
 

@@ -108,7 +108,7 @@ Namespace Layouts
 			Return _undo_history._has_leveled_graphic()
 		End Function
 
-		Private Function _clone_levels_() As Dictionary(Of LowerLeveledFeeder, LowerLeveledFeeder) Implements LeveledOM._clone_levels
+		Private Function _clone_levels_() As Dictionary(Of LowerLeveledFeeder, LowerLeveledFeeder)
 			Return _clone_levels()
 		End Function
 
@@ -226,7 +226,7 @@ Namespace Layouts
 			Return True
 		End Function
 
-		Private Function _obtain_atoms_extended_by_level_() As Dictionary(Of MixedFeeder, IEnumerable(Of CircuitOM)) Implements LeveledOM._obtain_atoms_extended_by_level
+		Private Function _obtain_atoms_extended_by_level_() As Dictionary(Of MixedFeeder, IEnumerable(Of CircuitOM))
 			Return _obtain_atoms_extended_by_level()
 		End Function
 

@@ -54,11 +54,11 @@ Namespace Layouts
 			_recreate_db_labels_from_right(False)
 		End Sub
 
-		Private Sub _box_with_final_circuits_left1(ByVal _box As Box) Implements SwitchBoardOM._box_with_final_circuits_left
+		Private Sub _box_with_final_circuits_left1(ByVal _box As Box)
 			_box_with_final_circuits_left(_box)
 		End Sub
 
-		Private Sub _box_with_final_circuits_right1(ByVal _box As Box) Implements SwitchBoardOM._box_with_final_circuits_right
+		Private Sub _box_with_final_circuits_right1(ByVal _box As Box)
 			_box_with_final_circuits_right(_box)
 		End Sub
 
@@ -149,7 +149,7 @@ Namespace Layouts
 			End Get
 		End Property
 
-		Private Sub _handle_coupled_incomer_isolator1(Optional ByVal _incomer_description_isolator As String = Nothing) Implements SwitchBoardOM._handle_coupled_incomer_isolator
+		Private Sub _handle_coupled_incomer_isolator1(Optional ByVal _incomer_description_isolator As String = Nothing)
 			_handle_coupled_incomer_isolator(_incomer_description_isolator)
 		End Sub
 

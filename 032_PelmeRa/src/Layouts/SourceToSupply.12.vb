@@ -307,7 +307,7 @@ Namespace Layouts
         ''' RCD settings are then copied to the other end's incomer. The other end is recorded for
         ''' undo before any change is made.
         ''' </summary>
-        Protected Function _show_tie_feeding_device(node As element, _cpd As Boolean) As Boolean Implements SwitchBoardOM._show_tie_feeding_device, Primitives.SwitchBoardOM._show_tie_feeding_device
+        Protected Function _show_tie_feeding_device(node As element, _cpd As Boolean) As Boolean Implements SwitchBoardOM._show_tie_feeding_device
             Dim _root_container = _obtain_root_container()
             Dim _switchboard = TryCast(CType(node, ElectricalOMCommon.Tree.TreeNode)?.Tag, SwitchBoardOM)
             Dim _tie = If(_root_container Is Nothing OrElse _switchboard Is Nothing, Nothing, _root_container.TieOfSlot(_switchboard))

@@ -22,7 +22,7 @@ Namespace Layouts
         End Sub
 
         Protected Sub _handle_untether_internal() _
-            Implements SwitchBoardOM._handle_untether_internal, Primitives.SwitchBoardOM._handle_untether_internal
+            Implements SwitchBoardOM._handle_untether_internal
 
             ' Neighbours are walked with _inclusive False, and this board is handled last. Each
             ' board is then processed once, and padding and AfterModification run once for the
@@ -46,7 +46,7 @@ Namespace Layouts
         End Sub
 
         Protected Sub _handle_tether_internal() _
-                Implements SwitchBoardOM._handle_tether_internal, Primitives.SwitchBoardOM._handle_tether_internal
+                Implements SwitchBoardOM._handle_tether_internal
 
             ' The same order as untethering: neighbours first without this board, then this board,
             ' then one padding adjustment.
@@ -61,7 +61,7 @@ Namespace Layouts
         End Sub
 
         Protected Sub _after_change_of_layer_for_self() _
-                Implements SwitchBoardOM._after_change_of_layer_for_self, Primitives.SwitchBoardOM._after_change_of_layer_for_self
+                Implements SwitchBoardOM._after_change_of_layer_for_self
 
             ' Circuits are paged before other-layer conductors are removed, and the conductor
             ' redraw is raised last.

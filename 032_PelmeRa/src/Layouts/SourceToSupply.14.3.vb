@@ -291,7 +291,7 @@ Namespace Layouts
         ''' <summary>
         ''' This is the explicit interface member, and it forwards to the protected traversal.
         ''' </summary>
-        Private Sub _Implements_SwitchBoardOM__traverse_switchboards() Implements SwitchBoardOM._traverse_switchboards
+        Private Sub _Implements_SwitchBoardOM__traverse_switchboards()
             Me._traverse_switchboards()
         End Sub
 #End Region

@@ -636,7 +636,7 @@ Namespace Layouts
             _next_switchboard._traverse_switchboards()
         End Sub
 
-        Private Sub _traverse_switchboards1() Implements SwitchBoardOM._traverse_switchboards
+        Private Sub _traverse_switchboards1()
             _traverse_switchboards()
         End Sub
 

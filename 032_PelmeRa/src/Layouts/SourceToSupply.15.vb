@@ -206,13 +206,13 @@ Namespace Layouts
             _recreate_db_labels_from_right(False)
         End Sub
 
-        Protected Sub _box_with_final_circuits_left(_box As Box) Implements SwitchBoardOM._box_with_final_circuits_left, Primitives.SwitchBoardOM._box_with_final_circuits_left
+        Protected Sub _box_with_final_circuits_left(_box As Box) Implements SwitchBoardOM._box_with_final_circuits_left
             _box.AddBox(Internal._BigBox)
             If _previous_switchboard._val IsNot Nothing Then
                 _get_active_previous()._box_with_final_circuits_left(_box)
             End If
         End Sub
-        Protected Sub _box_with_final_circuits_right(_box As Box) Implements SwitchBoardOM._box_with_final_circuits_right, Primitives.SwitchBoardOM._box_with_final_circuits_right
+        Protected Sub _box_with_final_circuits_right(_box As Box) Implements SwitchBoardOM._box_with_final_circuits_right
             _box.AddBox(Internal._BigBox)
             If _next_switchboard._val IsNot Nothing Then
                 _get_active_next()._box_with_final_circuits_right(_box)

@@ -204,7 +204,7 @@ Namespace Layouts
             _check_undo()
             Me.RemoveRCD(index, lindex, _label_properties)
         End Sub
-        Protected Sub _handle_coupled_incomer_isolator(Optional _incomer_description_isolator As String = Nothing) Implements Primitives.SwitchBoardOM._handle_coupled_incomer_isolator, Primitives.SwitchBoardOM._handle_coupled_incomer_isolator
+        Protected Sub _handle_coupled_incomer_isolator(Optional _incomer_description_isolator As String = Nothing) Implements Primitives.SwitchBoardOM._handle_coupled_incomer_isolator
             _check_undo()
             Dim img As DistributionBoard = Me.TreeNode
             Dim rmdelegate As _device_removal_delegate

@@ -294,6 +294,35 @@ Namespace Layouts
             MyBase.RemoveRCD(CUInt(index), lindex, VDFTypes.FeederSide.One, 0, _label_properties)
         End Sub
 
+
+        ''' <summary>Removes one coupled device, handing back its slot and its label settings.</summary>
+        Public Delegate Sub _device_removal_delegate(ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+
+        Protected Sub RemoveCoupledConductorNext(ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+            Internal._remove_coupled_conductor_next(Of VDFTypes.Incomer)(lindex, _label_properties)
+        End Sub
+        Protected Sub RemoveCoupledConductorPrevious(ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+            Internal._remove_coupled_conductor_previous(Of VDFTypes.Incomer)(lindex, _label_properties)
+        End Sub
+        Protected Sub RemoveCoupledIncomerRcdNext(ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+            Internal._remove_coupled_incomer_rcd_next(Of VDFTypes.RCD)(lindex, _label_properties)
+        End Sub
+        Protected Sub RemoveCoupledIncomerRcdPrevious(ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+            Internal._remove_coupled_incomer_rcd_previous(Of VDFTypes.RCD)(lindex, _label_properties)
+        End Sub
+        Protected Sub RemoveNextCpdIncomer(ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+            Internal._remove_coupled_incomer_sc_next(Of VDFTypes.CPD)(lindex, _label_properties)
+        End Sub
+        Protected Sub RemoveCoupledIncomerScPrevious(ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+            Internal._remove_coupled_incomer_sc_previous(Of VDFTypes.CPD)(lindex, _label_properties)
+        End Sub
+        Protected Sub RemoveNextIsolatorIncomer(ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+            Internal._remove_coupled_incomer_isolator_next(Of VDFTypes.Isolator)(lindex, _label_properties)
+        End Sub
+        Protected Sub RemovePreviousIsolatorIncomer(ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+            Internal._remove_coupled_incomer_isolator_previous(Of VDFTypes.Isolator)(lindex, _label_properties)
+        End Sub
+
 #End Region
 
     End Class

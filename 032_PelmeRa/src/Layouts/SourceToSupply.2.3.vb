@@ -25,11 +25,11 @@ Namespace Layouts
             Return _obtain_vdgroups_from_left(_cond)
         End Function
 
-        Private Sub _add_from_other_vdgroups_ifc() Implements SwitchBoardOM._add_from_other_vdgroups
+        Private Sub _add_from_other_vdgroups_ifc()
             _add_from_other_vdgroups()
         End Sub
 
-        Private Sub _remove_from_other_vdgroups_ifc() Implements SwitchBoardOM._remove_from_other_vdgroups
+        Private Sub _remove_from_other_vdgroups_ifc()
             _remove_from_other_vdgroups()
         End Sub
 
@@ -52,7 +52,7 @@ Namespace Layouts
 
         End Sub
 
-        Private Sub _create_switchboard_for_previous_switchboard_ifc() Implements SwitchBoardOM._create_switchboard_for_previous_switchboard
+        Private Sub _create_switchboard_for_previous_switchboard_ifc()
             _create_switchboard_for_previous_switchboard()
         End Sub
 
@@ -88,11 +88,11 @@ Namespace Layouts
             Return _remove_previous_switchboard_internal()
         End Function
 
-        Private Sub _manage_vdgroup_for_decoupling_left_ifc() Implements SwitchBoardOM._manage_vdgroup_for_decoupling_left
+        Private Sub _manage_vdgroup_for_decoupling_left_ifc()
             _manage_vdgroup_for_decoupling_left()
         End Sub
 
-        Private Sub _manage_vdgroup_for_decoupling_right_ifc() Implements SwitchBoardOM._manage_vdgroup_for_decoupling_right
+        Private Sub _manage_vdgroup_for_decoupling_right_ifc()
             _manage_vdgroup_for_decoupling_right()
         End Sub
 
@@ -115,11 +115,11 @@ Namespace Layouts
             End Get
         End Property
 
-        Private Sub _qmake_closed_next_ifc() Implements SwitchBoardOM._qmake_closed_next
+        Private Sub _qmake_closed_next_ifc()
             _qmake_closed_next()
         End Sub
 
-        Private Sub _qmake_closed_previous_ifc() Implements SwitchBoardOM._qmake_closed_previous
+        Private Sub _qmake_closed_previous_ifc()
             _qmake_closed_previous()
         End Sub
 

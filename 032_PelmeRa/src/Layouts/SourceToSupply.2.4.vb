@@ -125,7 +125,7 @@ Namespace Layouts
             Me._switchboard_next._val._undo_active = True
 
         End Sub
-        Protected Sub _create_switchboard_for_previous_switchboard() Implements Primitives.SwitchBoardOM._create_switchboard_for_previous_switchboard, Primitives.SwitchBoardOM._create_switchboard_for_previous_switchboard
+        Protected Sub _create_switchboard_for_previous_switchboard() Implements Primitives.SwitchBoardOM._create_switchboard_for_previous_switchboard
             _check_undo()
             Me._switchboard_previous._val = Me._create_switchboard
             Me._remove_devices_from_coupling_swb(Me._switchboard_previous._val)

@@ -92,7 +92,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
         Return _downstream_from_layer_transfer_self(_circuit, _begun_dispose, visited) OrElse _downstream_for_layer_transfer_left_or_right(_circuit, _begun_dispose, visited)
     End Function
 
-    Protected Sub _box_from_left(_box As MiviTro.Geometry.Box, _box_for_conductors As MiviTro.Geometry.Box, _box_no_incomer As MiviTro.Geometry.Box) Implements Primitives.SwitchBoardOM._box_from_left, Primitives.SwitchBoardOM._box_from_left
+    Protected Sub _box_from_left(_box As MiviTro.Geometry.Box, _box_for_conductors As MiviTro.Geometry.Box, _box_no_incomer As MiviTro.Geometry.Box) Implements Primitives.SwitchBoardOM._box_from_left
         _check_undo_groupboxes()
         Dim root_container As RootContainer = _obtain_root_container()
         ' Every section along the walk gets the same boxes. Each one registers itself with the
@@ -110,7 +110,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
             End If
         End If
     End Sub
-    Protected Sub _box_from_right(_box As MiviTro.Geometry.Box, _box_for_conductors As MiviTro.Geometry.Box, _box_no_incomer As MiviTro.Geometry.Box) Implements Primitives.SwitchBoardOM._box_from_right, Primitives.SwitchBoardOM._box_from_right
+    Protected Sub _box_from_right(_box As MiviTro.Geometry.Box, _box_for_conductors As MiviTro.Geometry.Box, _box_no_incomer As MiviTro.Geometry.Box) Implements Primitives.SwitchBoardOM._box_from_right
         ' This mirrors _box_from_left, walking to the right.
         _check_undo_groupboxes()
         Dim root_container As RootContainer = _obtain_root_container()
@@ -226,7 +226,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
             ns.RaiseDrawConductor()
         End If
     End Sub
-    Public Sub _place_next_switchboards() Implements Primitives.SwitchBoardOM._place_next_switchboards, Primitives.SwitchBoardOM._place_next_switchboards
+    Public Sub _place_next_switchboards() Implements Primitives.SwitchBoardOM._place_next_switchboards
         If _next_switchboard._val Is Nothing Then Return
         ' Placement walks the whole chain to the right. AfterModification runs only on the central
         ' section.

@@ -25,7 +25,7 @@ Namespace Layouts
 
 
 
-        Protected Sub _add_from_coupled_switchboards_right(_pairs As List(Of Triplet), _list As List(Of CircuitOM), _source As CircuitOM, Optional _inclusive As Boolean = True) Implements SwitchBoardOM._add_from_coupled_switchboards_right, Primitives.SwitchBoardOM._add_from_coupled_switchboards_right
+        Protected Sub _add_from_coupled_switchboards_right(_pairs As List(Of Triplet), _list As List(Of CircuitOM), _source As CircuitOM, Optional _inclusive As Boolean = True) Implements SwitchBoardOM._add_from_coupled_switchboards_right
 
             If _inclusive Then _pairs.Add(New Triplet(_source, Me)) : _list.Add(Me) ''' Consider the new pair
 

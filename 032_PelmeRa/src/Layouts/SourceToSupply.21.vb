@@ -104,7 +104,7 @@ Namespace Layouts
 		''' A closed switch continues to the next board, unless that board is currently removing
 		''' this one, which would walk back into the board being uncoupled.
 		''' </summary>
-		Protected Sub _traverse_switchboards() Implements Global.PelmeRa.Primitives.SwitchBoardOM._traverse_switchboards, Primitives.SwitchBoardOM._traverse_switchboards
+		Protected Sub _traverse_switchboards() Implements Global.PelmeRa.Primitives.SwitchBoardOM._traverse_switchboards
 			Dim _next_switchboard = CType(_get_active_next(), Global.PelmeRa.Primitives.SwitchBoardOM)
 			If _next_switchboard IsNot Nothing Then
 				If _switch_open() Then

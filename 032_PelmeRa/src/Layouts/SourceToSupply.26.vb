@@ -112,7 +112,7 @@ Namespace Layouts
             _placing = False
         End Sub
         Dim _making_not_central As Boolean
-        Protected Function _obtain_vdgroups_from_right(Optional ByVal _cond As Boolean = False) As MiviTro.Professional.vdPrimaries.vdGroup Implements SwitchBoardOM._obtain_vdgroups_from_right, Primitives.SwitchBoardOM._obtain_vdgroups_from_right
+        Protected Function _obtain_vdgroups_from_right(Optional ByVal _cond As Boolean = False) As MiviTro.Professional.vdPrimaries.vdGroup Implements SwitchBoardOM._obtain_vdgroups_from_right
             Dim _result As New MiviTro.Professional.vdPrimaries.vdGroup
             ' _cond True leaves out this board's own figures. Neighbours always include theirs,
             ' since they are called with False.
@@ -133,7 +133,7 @@ Namespace Layouts
             End If
             Return _result
         End Function
-        Protected Function _obtain_vdgroups_from_left(Optional ByVal _cond As Boolean = False) As MiviTro.Professional.vdPrimaries.vdGroup Implements SwitchBoardOM._obtain_vdgroups_from_left, Primitives.SwitchBoardOM._obtain_vdgroups_from_left
+        Protected Function _obtain_vdgroups_from_left(Optional ByVal _cond As Boolean = False) As MiviTro.Professional.vdPrimaries.vdGroup Implements SwitchBoardOM._obtain_vdgroups_from_left
             Dim _result As New MiviTro.Professional.vdPrimaries.vdGroup
             If _cond = False Then
                 For Each _figure As Object In _group
@@ -150,7 +150,7 @@ Namespace Layouts
             End If
             Return _result
         End Function
-        Protected Sub _add_from_other_vdgroups() Implements SwitchBoardOM._add_from_other_vdgroups, Primitives.SwitchBoardOM._add_from_other_vdgroups
+        Protected Sub _add_from_other_vdgroups() Implements SwitchBoardOM._add_from_other_vdgroups
             _check_undo_vdgroup()
             ' Called with True so this board's own figures are not added back into its own group.
             Dim tmp_groups_left As MiviTro.Professional.vdPrimaries.vdGroup = _obtain_vdgroups_from_left(True)
@@ -159,7 +159,7 @@ Namespace Layouts
             _add_from_group(tmp_groups_right)
 
         End Sub
-        Protected Sub _remove_from_other_vdgroups() Implements SwitchBoardOM._remove_from_other_vdgroups, Primitives.SwitchBoardOM._remove_from_other_vdgroups
+        Protected Sub _remove_from_other_vdgroups() Implements SwitchBoardOM._remove_from_other_vdgroups
             _check_undo_vdgroup()
             ' Called with True so only the neighbours' figures are removed from this board's
             ' group.

@@ -138,7 +138,7 @@ Namespace Layouts
         ''' The interface entry forwards to the overridable method, so subclasses can change the
         ''' walk.
         ''' </summary>
-        Private Sub SourceToSupply__layout_final_circuits_from_left(ByVal _final_circuits As System.Collections.Generic.List(Of Primitives.CircuitOM)) Implements Primitives.SwitchBoardOM._layout_final_circuits_from_left
+        Private Sub SourceToSupply__layout_final_circuits_from_left(ByVal _final_circuits As System.Collections.Generic.List(Of Primitives.CircuitOM))
             _layout_final_circuits_from_left(_final_circuits)
         End Sub
 

@@ -118,7 +118,7 @@ Namespace Layouts
         End Sub
 
 
-        Protected Sub _manage_vdgroup_for_decoupling_left() Implements SwitchBoardOM._manage_vdgroup_for_decoupling_left, Primitives.SwitchBoardOM._manage_vdgroup_for_decoupling_left
+        Protected Sub _manage_vdgroup_for_decoupling_left() Implements SwitchBoardOM._manage_vdgroup_for_decoupling_left
 
             Call _check_undo()
             Call Me._remove_from_other_vdgroups_left()
@@ -126,7 +126,7 @@ Namespace Layouts
         End Sub
 
 
-        Protected Sub _manage_vdgroup_for_decoupling_right() Implements SwitchBoardOM._manage_vdgroup_for_decoupling_right, Primitives.SwitchBoardOM._manage_vdgroup_for_decoupling_right
+        Protected Sub _manage_vdgroup_for_decoupling_right() Implements SwitchBoardOM._manage_vdgroup_for_decoupling_right
 
             Call _check_undo()
             Call Me._remove_from_other_vdgroups_right()
@@ -390,7 +390,7 @@ Namespace Layouts
         ''' code that handles as quick make as possible next switchboards as closed with no recursive passage in order to avoid treeview duplicate entropy
         ''' </summary>
         ''' <remarks></remarks>
-        Protected Sub _qmake_closed_next() Implements SwitchBoardOM._qmake_closed_next, Primitives.SwitchBoardOM._qmake_closed_next
+        Protected Sub _qmake_closed_next() Implements SwitchBoardOM._qmake_closed_next
 
             ' Nothing to do when the next board already supplies this one.
             If Me.ActiveSupply Is Me._get_active_next() Then Exit Sub
@@ -453,7 +453,7 @@ Namespace Layouts
         ''' code that handles as quick make as possible previous switchboards as closed with no recursive passage in order to avoid treeview duplicate entropy
         ''' </summary>
         ''' <remarks></remarks>
-        Protected Sub _qmake_closed_previous() Implements SwitchBoardOM._qmake_closed_previous, Primitives.SwitchBoardOM._qmake_closed_previous
+        Protected Sub _qmake_closed_previous() Implements SwitchBoardOM._qmake_closed_previous
 
             ' Nothing to do when the previous board already supplies this one.
             If Me.ActiveSupply Is Me._get_active_previous() Then Exit Sub

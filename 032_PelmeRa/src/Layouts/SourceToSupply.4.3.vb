@@ -35,7 +35,7 @@ Namespace Layouts
         ''' The same list is passed along the chain of active previous boards, so each board's final
         ''' circuits go into one list.
         ''' </summary>
-        Protected Overridable Sub _layout_final_circuits_from_left(ByVal _final_circuits As List(Of CircuitOM)) Implements SwitchBoardOM._layout_final_circuits_from_left, Primitives.SwitchBoardOM._layout_final_circuits_from_left
+        Protected Overridable Sub _layout_final_circuits_from_left(ByVal _final_circuits As List(Of CircuitOM)) Implements SwitchBoardOM._layout_final_circuits_from_left
             _layout_final_circuits_no_alignment_no_conductor(_final_circuits)
             Dim active_previous As SwitchBoardOM = _get_active_previous()
             If active_previous IsNot Nothing Then active_previous._layout_final_circuits_from_left(_final_circuits)
@@ -50,7 +50,7 @@ Namespace Layouts
             If active_next IsNot Nothing Then active_next._layout_final_circuits_from_right(_final_circuits, True)
         End Sub
 
-        Protected Overridable Sub _draw_conductors_final_circuits_from_left() Implements SwitchBoardOM._draw_conductors_final_circuits_from_left, Primitives.SwitchBoardOM._draw_conductors_final_circuits_from_left
+        Protected Overridable Sub _draw_conductors_final_circuits_from_left() Implements SwitchBoardOM._draw_conductors_final_circuits_from_left
             _draw_conductors_final_circuits(Atoms, ManagedSwitchboards, AddressOf _pdraw_conductor, False)
             Dim active_previous As SwitchBoardOM = _get_active_previous()
             If active_previous IsNot Nothing Then active_previous._draw_conductors_final_circuits_from_left()
@@ -110,7 +110,7 @@ Namespace Layouts
         ''' <summary>
         ''' Only the active board raises a layout request.
         ''' </summary>
-        Protected Sub _RaiseNeedLayoutInternal() Implements SwitchBoardOM._RaiseNeedLayoutInternal, Primitives.SwitchBoardOM._RaiseNeedLayoutInternal
+        Protected Sub _RaiseNeedLayoutInternal() Implements SwitchBoardOM._RaiseNeedLayoutInternal
             If _active_switchboard Then MyBase.RaiseNeedLayout()
         End Sub
 
@@ -156,7 +156,7 @@ Namespace Layouts
         ''' exception is thrown. The supply index is mapped through _supplies_indices to pick the
         ''' manager's coordinate slot.
         ''' </summary>
-        Protected Function _coord_from_layout_manager() As IntRef() Implements SwitchBoardOM._coord_from_layout_manager, Primitives.SwitchBoardOM._coord_from_layout_manager
+        Protected Function _coord_from_layout_manager() As IntRef() Implements SwitchBoardOM._coord_from_layout_manager
             Dim manager As LayoutOM = LayoutManager
             If manager IsNot Nothing Then
                 Try
@@ -301,7 +301,7 @@ Namespace Layouts
         ''' The group is rebuilt from scratch: each single source's vdGroup first, then Internal
         ''' last.
         ''' </summary>
-        Protected Sub _initialize_vdgroup() Implements SwitchBoardOM._initialize_vdgroup, Primitives.SwitchBoardOM._initialize_vdgroup
+        Protected Sub _initialize_vdgroup() Implements SwitchBoardOM._initialize_vdgroup
             _check_undo_vdgroup()
             _group.RemoveAll()
             For Each single_source As SingleSourceOM In _supplies.Where(Function(circuit As CircuitOM) TypeOf circuit Is SingleSourceOM)

@@ -15,7 +15,7 @@ Namespace Layouts
     Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements SwitchBoardOM
-        Private Sub SwitchBoardOM__draw_conductors_final_circuits_from_left() Implements SwitchBoardOM._draw_conductors_final_circuits_from_left
+        Private Sub SwitchBoardOM__draw_conductors_final_circuits_from_left()
             _draw_conductors_final_circuits_from_left()
         End Sub
         Private Sub SwitchBoardOM__draw_conductors_final_circuits_from_right(ByVal _downstream As Boolean) Implements SwitchBoardOM._draw_conductors_final_circuits_from_right
@@ -52,7 +52,7 @@ Namespace Layouts
             _central_switchboard = New Ptr(Of Boolean)(True)
             _former_active_switchboard = New Ptr(Of SwitchBoardOM)()
         End Sub
-        Private Sub SwitchBoardOM__RaiseNeedLayoutInternal() Implements SwitchBoardOM._RaiseNeedLayoutInternal
+        Private Sub SwitchBoardOM__RaiseNeedLayoutInternal()
             _RaiseNeedLayoutInternal()
         End Sub
         Public Property ChangingSupply As Boolean Implements SwitchBoardOM.ChangingSupply
@@ -73,7 +73,7 @@ Namespace Layouts
             If _previous_switchboard._val Is Nothing Then Return
             _get_active_previous()._coord_from_left(_coupled_index)
         End Sub
-        Private Function SwitchBoardOM__coord_from_layout_manager() As IntRef() Implements SwitchBoardOM._coord_from_layout_manager
+        Private Function SwitchBoardOM__coord_from_layout_manager() As IntRef()
             Return _coord_from_layout_manager()
         End Function
         ''' <summary>
@@ -99,7 +99,7 @@ Namespace Layouts
                 _active_supply._val = value
             End Set
         End Property
-        Private Sub SwitchBoardOM__initialize_vdgroup() Implements SwitchBoardOM._initialize_vdgroup
+        Private Sub SwitchBoardOM__initialize_vdgroup()
             _initialize_vdgroup()
         End Sub
         ''' <summary>

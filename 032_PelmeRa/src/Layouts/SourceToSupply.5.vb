@@ -72,13 +72,13 @@ Namespace Layouts
                 Return Nothing
             End Get
         End Property
-        Private Sub _layout_final_circuits_from_left_m(_final_circuits As List(Of CircuitOM)) Implements SwitchBoardOM._layout_final_circuits_from_left
+        Private Sub _layout_final_circuits_from_left_m(_final_circuits As List(Of CircuitOM))
             _layout_final_circuits_from_left(_final_circuits)
         End Sub
         Private Sub _layout_final_circuits_from_right_m(_final_circuits As List(Of CircuitOM), _downstream As Boolean) Implements SwitchBoardOM._layout_final_circuits_from_right
             _layout_final_circuits_from_right(_final_circuits, _downstream)
         End Sub
-        Private Sub _draw_conductors_final_circuits_from_left_m() Implements SwitchBoardOM._draw_conductors_final_circuits_from_left
+        Private Sub _draw_conductors_final_circuits_from_left_m()
             _draw_conductors_final_circuits_from_left()
         End Sub
         Private Sub _draw_conductors_final_circuits_from_right_m(_downstream As Boolean) Implements SwitchBoardOM._draw_conductors_final_circuits_from_right
@@ -136,7 +136,7 @@ Namespace Layouts
             End If
             Return _res
         End Function
-        Private Sub _RaiseNeedLayoutInternal_m() Implements SwitchBoardOM._RaiseNeedLayoutInternal
+        Private Sub _RaiseNeedLayoutInternal_m()
             _RaiseNeedLayoutInternal()
         End Sub
         ''' <summary>
@@ -215,7 +215,7 @@ Namespace Layouts
                 End If
             End If
         End Sub
-        Private Function _coord_from_layout_manager_m() As IntRef() Implements SwitchBoardOM._coord_from_layout_manager
+        Private Function _coord_from_layout_manager_m() As IntRef()
             Return _coord_from_layout_manager()
         End Function
         ''' <summary>

@@ -37,7 +37,7 @@ Namespace Layouts
 #Region "spare node for switchboard"
 
         Private _autoSpare As ElectricalOMCommon.Tree.TreeNode
-        Public Property AutoSpareNode As ElectricalOMCommon.Tree.TreeNode Implements SwitchBoardOM.AutoSpareNode, Primitives.SwitchBoardOM.AutoSpareNode
+        Public Property AutoSpareNode As ElectricalOMCommon.Tree.TreeNode Implements SwitchBoardOM.AutoSpareNode
             Get
                 Return _autoSpare
             End Get

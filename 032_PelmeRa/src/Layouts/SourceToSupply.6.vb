@@ -297,7 +297,7 @@ Namespace Layouts
         ''' The result runs from the furthest-left board to this one, because the previous chain is
         ''' collected before this board's own pairs.
         ''' </summary>
-        Public Function _obtain_managed_pairs_from_left(_manager As LayoutOM, Optional _unmanaged As Boolean = False) As List(Of Triplet) Implements SwitchBoardOM._obtain_managed_pairs_from_left, Primitives.SwitchBoardOM._obtain_managed_pairs_from_left
+        Public Function _obtain_managed_pairs_from_left(_manager As LayoutOM, Optional _unmanaged As Boolean = False) As List(Of Triplet) Implements SwitchBoardOM._obtain_managed_pairs_from_left
             Dim pairs As New List(Of Triplet)
             Dim _previous As SwitchBoardOM = _get_active_previous()
             If _previous IsNot Nothing Then
@@ -321,7 +321,7 @@ Namespace Layouts
             Return pairs
         End Function
 
-        Public Function _obtain_pairs_from_right() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs_from_right, Primitives.SwitchBoardOM._obtain_pairs_from_right
+        Public Function _obtain_pairs_from_right() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs_from_right
             Dim pairs As List(Of Triplet) = _obtain_pairs_internal()
             Dim _next As SwitchBoardOM = _get_active_next()
             If _next IsNot Nothing Then
@@ -329,7 +329,7 @@ Namespace Layouts
             End If
             Return pairs
         End Function
-        Public Function _obtain_pairs_from_left() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs_from_left, Primitives.SwitchBoardOM._obtain_pairs_from_left
+        Public Function _obtain_pairs_from_left() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs_from_left
             Dim pairs As New List(Of Triplet)
             Dim _previous As SwitchBoardOM = _get_active_previous()
             If _previous IsNot Nothing Then
@@ -339,7 +339,7 @@ Namespace Layouts
             Return pairs
         End Function
 
-        Protected Function _obtain_pairs() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs, Primitives.SwitchBoardOM._obtain_pairs
+        Protected Function _obtain_pairs() As List(Of Triplet) Implements SwitchBoardOM._obtain_pairs
             Dim pairs As New List(Of Triplet)
             Dim _previous As SwitchBoardOM = _get_active_previous()
             If _previous IsNot Nothing Then

@@ -107,7 +107,7 @@ Namespace Layouts
             End If
 
         End Sub
-        Private Sub _SwitchBoardOM_remove_supply(ByVal u As UInteger) Implements SwitchBoardOM._remove_supply
+        Private Sub _SwitchBoardOM_remove_supply(ByVal u As UInteger)
             _remove_supply(u)
         End Sub
 

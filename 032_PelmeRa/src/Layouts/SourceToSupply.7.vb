@@ -268,7 +268,7 @@ Namespace Layouts
             ' own phase.
             If supply.TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(supply.TreeNode, DistributionBoard).
                                                                                                     IsInverter Then
-                _reset_connections_from_phase(u, Elements.Phase.CUSTOM, FeederSide.Two)
+                _reset_connections_from_phase(u, ElectricalOMCommon.Elements.Phase.CUSTOM, FeederSide.Two)
             Else
                 _reset_connections_from_phase(u, supply.Phase, FeederSide.Two)
             End If

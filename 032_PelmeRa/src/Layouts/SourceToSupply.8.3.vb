@@ -139,7 +139,7 @@ Namespace Layouts
 
 #Region "Reset Supply Information, and RemoveElements"
         Protected Sub _reset_supply_information_for_change_of_shape(ByVal _old_supply As CircuitOM, ByVal _new_supply As CircuitOM,
-                                                        ByVal _old_index As Integer, ByVal _new_index As Integer) Implements Primitives.SwitchBoardOM._reset_supply_information_for_change_of_shape, Primitives.SwitchBoardOM._reset_supply_information_for_change_of_shape
+                                                        ByVal _old_index As Integer, ByVal _new_index As Integer) Implements Primitives.SwitchBoardOM._reset_supply_information_for_change_of_shape
             _reset_supply_information(_old_supply, _new_supply, _old_index, _new_index)
             ' After a change of shape there is no active supply, even if the old supply was the
             ' active one.

@@ -458,7 +458,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
         _layout_manager_padding_adjustment_internal()
     End Sub
 
-    Private Sub SwitchBoardOM_remove_supply(u As UInt32) Implements Primitives.SwitchBoardOM._remove_supply
+    Private Sub SwitchBoardOM_remove_supply(u As UInt32)
         _remove_supply(u)
     End Sub
 

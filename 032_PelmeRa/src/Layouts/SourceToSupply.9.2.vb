@@ -28,7 +28,7 @@ Namespace Layouts
         ''' Maps each db fed by one of parallelsources to its supply. This board's own boards come
         ''' first, then those of the coupled switchboards whose side B is visible.
         ''' </summary>
-        Public Function getParallelDBsToCalc(parallelsources As List(Of supply)) As Dictionary(Of db, supply) Implements SwitchBoardOM.getParallelDBsToCalc, Primitives.SwitchBoardOM.getParallelDBsToCalc
+        Public Function getParallelDBsToCalc(parallelsources As List(Of supply)) As Dictionary(Of db, supply) Implements SwitchBoardOM.getParallelDBsToCalc
 
 
             If Not TypeOf Me Is SwitchBoardOM Then Return Nothing
@@ -83,7 +83,7 @@ Namespace Layouts
         ''' switches fed by a listed supply are closed and all the others are opened. _closed is
         ''' kept in step with each switch.
         ''' </summary>
-        Public Sub MakeCloseOpenSwitchForParrallelCouplingSections(parallelList As List(Of supply)) Implements SwitchBoardOM.MakeCloseOpenSwitchForParrallelCouplingSections, Primitives.SwitchBoardOM.MakeCloseOpenSwitchForParrallelCouplingSections
+        Public Sub MakeCloseOpenSwitchForParrallelCouplingSections(parallelList As List(Of supply)) Implements SwitchBoardOM.MakeCloseOpenSwitchForParrallelCouplingSections
             Dim allsw As New List(Of SwitchBoardOM)
             Dim complt = False
             _optain_all_coupled_switchboards(allsw, complt)

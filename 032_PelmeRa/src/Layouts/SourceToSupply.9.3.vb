@@ -14,7 +14,7 @@ Namespace Layouts
         Implements SwitchBoardOM
 
 
-        Protected Sub _remove_layout_manager() Implements SwitchBoardOM._remove_layout_manager, Primitives.SwitchBoardOM._remove_layout_manager
+        Protected Sub _remove_layout_manager() Implements SwitchBoardOM._remove_layout_manager
             If Not Me._layout_manager._val Is Nothing Then
                 ' Kept in a local so Update can still run on the manager after removal.
                 Dim layout_manager As LayoutOM = Me._layout_manager._val
@@ -23,7 +23,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Private Sub _remove_layout_manager2() Implements SwitchBoardOM._remove_layout_manager
+        Private Sub _remove_layout_manager2()
             Me._remove_layout_manager()
         End Sub
 
@@ -112,7 +112,7 @@ Namespace Layouts
             Return Me._get_active_next()
         End Function
 
-        Public Sub _displace_left(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._displace_left, Primitives.SwitchBoardOM._displace_left
+        Public Sub _displace_left(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._displace_left
             Me._check_undo()
             ' With _go False only the neighbours move. Neighbours are always called with True, so
             ' the whole chain on that side moves.
@@ -125,7 +125,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Sub _displace_right(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements SwitchBoardOM._displace_right, Primitives.SwitchBoardOM._displace_right
+        Public Sub _displace_right(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements SwitchBoardOM._displace_right
             Me._check_undo()
             If _go Then
                 MyBase.Displacement(False) = _ff
@@ -141,7 +141,7 @@ Namespace Layouts
             Me.BaseOrigin += _ff
         End Sub
 
-        Public Sub _offset_left(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._offset_left, Primitives.SwitchBoardOM._offset_left
+        Public Sub _offset_left(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._offset_left
             Me._check_undo()
             If _go Then
                 Me._offset_internal(_ff)
@@ -152,7 +152,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Sub _offset_right(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._offset_right, Primitives.SwitchBoardOM._offset_right
+        Public Sub _offset_right(_ff As MiviTro.Geometry.gPoint, Optional _go As Boolean = True) Implements Primitives.SwitchBoardOM._offset_right
             Me._check_undo()
             If _go Then
                 Me._offset_internal(_ff)
@@ -182,7 +182,7 @@ Namespace Layouts
             Next
         End Sub
 
-        Protected Sub _origin_internal(_f As MiviTro.Geometry.gPoint) Implements SwitchBoardOM._origin_internal, Primitives.SwitchBoardOM._origin_internal
+        Protected Sub _origin_internal(_f As MiviTro.Geometry.gPoint) Implements SwitchBoardOM._origin_internal
             Dim obj As SwitchBoardOM = Me._get_active_previous
             If Not obj Is Nothing Then
                 ' While the previous board is placing this switchboard, only this board and those
@@ -197,7 +197,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Private Sub _origin_internal2(_f As MiviTro.Geometry.gPoint) Implements SwitchBoardOM._origin_internal
+        Private Sub _origin_internal2(_f As MiviTro.Geometry.gPoint)
             Me._origin_internal(_f)
         End Sub
 

@@ -119,7 +119,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
                         _way_s0 = _part
                     Else
 
-                        If [Phase] = Elements.Phase.PhaseSOrT Then
+                        If [Phase] = ElectricalOMCommon.Elements.Phase.PhaseSOrT Then
                             If db_node.Index > 0 AndAlso db_node.Parent IsNot Nothing Then
                                 Dim _feeder = CType(db_node.Parent.Nodes(db_node.Index - 1), element)
                                 If _feeder.type = 1 AndAlso
@@ -167,7 +167,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
                 ' for them.
                 _way_s0 += CType(circuit.TreeNode, element).type / CType(TreeNode, element).type
                 ' fix custom placement onto next waiting base section
-                If [Phase] = Elements.Phase.PhaseSOrT AndAlso
+                If [Phase] = ElectricalOMCommon.Elements.Phase.PhaseSOrT AndAlso
                                 CType(circuit.TreeNode, element).type = 1 AndAlso
                                 circuit.TreeNode.Index > 0 AndAlso
                                 circuit.TreeNode.Parent IsNot Nothing AndAlso

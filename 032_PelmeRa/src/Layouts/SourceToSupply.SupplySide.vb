@@ -149,7 +149,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
     Protected Sub _shift_down_supplies_indices(u As UInteger)
         _check_undo()
         ' S-or-T boards shift indices by ways; other phases use a plain array shift.
-        If [Phase] = Elements.Phase.PhaseSOrT Then
+        If [Phase] = ElectricalOMCommon.Elements.Phase.PhaseSOrT Then
             Arrays._shift_ways_down(_supplies_indices, _supplies_indices.Length, u)
         Else
             Arrays._shift_array_down(_supplies_indices, _supplies_indices.Length, u)

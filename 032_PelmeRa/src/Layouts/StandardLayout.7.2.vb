@@ -125,27 +125,27 @@ Namespace Layouts
         '============================================================================================================
 
         Public Overrides Sub RemoveAllDevices(ByVal index As UInteger,
-                                      ph As Elements.Phase,
+                                      ph As ElectricalOMCommon.Elements.Phase,
                                       Optional side As FeederSide = FeederSide.One)
 
             Me.Internal._remove_all_devices(index, side)
             Select Case ph
-                Case Elements.Phase.All, Elements.Phase.No_Phase
+                Case ElectricalOMCommon.Elements.Phase.All, ElectricalOMCommon.Elements.Phase.No_Phase
 
-                Case Elements.Phase.First_Two
+                Case ElectricalOMCommon.Elements.Phase.First_Two
                     Me.Internal._remove_all_devices(index + 1, side)
                     Me.Internal._remove_all_devices(index + 2, side)
 
-                Case Elements.Phase.Last_Two
+                Case ElectricalOMCommon.Elements.Phase.Last_Two
                     Me.Internal._remove_all_devices(index + 1, side)
                     Me.Internal._remove_all_devices(index + 2, side)
 
-                Case Elements.Phase.No_Neutral
+                Case ElectricalOMCommon.Elements.Phase.No_Neutral
                     Me.Internal._remove_all_devices(index + 1, side)
                     Me.Internal._remove_all_devices(index + 2, side)
 
 
-                Case Elements.Phase.No_Second
+                Case ElectricalOMCommon.Elements.Phase.No_Second
                     Me.Internal._remove_all_devices(index + 1, side)
                     Me.Internal._remove_all_devices(index + 2, side)
 

@@ -13,6 +13,8 @@ Public Interface BaseOM
     ''' </summary>
     Shadows Property Layer(Optional ByVal _post_op As Boolean = False) As vdPrimaries.vdLayer
     Sub Dispose()
+    ''' <summary>The element's graphic (its figure on the schematic).</summary>
+    Property Internal As Object
 
     Sub Undocument()
     Sub AddFigure()

@@ -18,6 +18,13 @@ Public Interface CircuitOM
     Event Removed(ByVal who As CircuitOM)
 
 
+    Property Group As LayoutOM
+    Property RetainOrientation As Boolean
+    Property NoLayoutDependents As Boolean
+    Property Devices As LinkedList(Of VDFTypes.BaseShape)()
+    Property ExternalDevices As LinkedList(Of VDFTypes.BaseShape)
+    ReadOnly Property ConductorArray As ConductorOM()
+
     'methods
     Sub _add_figures_to_group(ByVal _group As vdPrimaries.vdGroup)
 
@@ -187,7 +194,7 @@ Public Interface CircuitOM
     ReadOnly Property Coupled As Boolean
     Property Deleted As Boolean
     Sub DisableForceLayout(_guid As Guid)
-    Property Document As vdDocument
+    Property Document As MiviTro.Professional.vdObjects.vdDocument
     Property ForcedIncomerOrientation As Boolean
     Function ForceLayout() As Guid
     Property IsManualMode As Boolean
@@ -199,7 +206,7 @@ Public Interface CircuitOM
     Property NeedsRedocumentFigures As Boolean
     Property Origin(Optional ByVal _cond As Boolean = False) As gPoint
     ReadOnly Property Parent As CircuitOM
-    Property Phase As Elements.Phase
+    Property Phase As ElectricalOMCommon.Elements.Phase
     WriteOnly Property QuickDisplacement As Object
     Property Rearrangement As Boolean
     Property Source As Object
@@ -207,6 +214,6 @@ Public Interface CircuitOM
     ReadOnly Property Tag As CircuitOM
     Property TGroup As List(Of CircuitOM)
     Sub _number_and_phase(ByRef _num As Integer, ByRef _single_ph As Boolean)
-    Property TreeNode As Tree.TreeNode
+    Property TreeNode As ElectricalOMCommon.Tree.TreeNode
 End Interface
 End Namespace

@@ -86,7 +86,6 @@ Public Interface FeederOM
     Function Way(ByVal u As UInt16, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) As gPoint
     ReadOnly Property ConductorShown As Boolean
     Property Floating As Boolean
-    Property Internal As Object
     Property NoInitialLayout As Boolean
 End Interface
 End Namespace

@@ -209,5 +209,7 @@ Public Interface GroupOM
     Property NeedsLayout(_side As VDFTypes.FeederSide) As Boolean
     Property NeedsRaiseNeedLayout As Boolean
 
+    Property Copying As Boolean
+    Property Small3ph As Boolean
 End Interface
 End Namespace

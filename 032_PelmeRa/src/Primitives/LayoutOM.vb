@@ -482,11 +482,11 @@ Namespace Primitives
       Property pY As Double
       Function Terminal(Optional ByVal _source As LayoutOM = Nothing, Optional ByRef index As UInt32 = CType(Nothing, UInt32)) As gPoint
       Property Untethered As Boolean
-      Sub _AddNode(node As Tree.TreeNode)
+      Sub _AddNode(node As ElectricalOMCommon.Tree.TreeNode)
       Sub _draw_conductors_extension_board()
       Sub _layout_final_circuits(ByVal _source_box As Box, ByVal _final_circuits As List(Of CircuitOM))
-      Sub _NodeRemoved(node As Tree.TreeNode)
-      Sub _NodeRemovedNoDisposal(node As Tree.TreeNode)
+      Sub _NodeRemoved(node As ElectricalOMCommon.Tree.TreeNode)
+      Sub _NodeRemovedNoDisposal(node As ElectricalOMCommon.Tree.TreeNode)
       Function _number_of_switches_from_sb(_sb As SwitchBoardOM) As UInteger
       Property _Origin As gPoint
       Sub _post_shift_op_indexes(ByVal _start_index As Int32, ByVal _stop_index As Int32, ByVal _step As Int32, ByVal _atoms As Groups.BasicContainer(Of Primitives.CircuitOM), ByVal _managed_switchboards As Groups.BasicContainer(Of Primitives.CircuitOM), ByVal _all_switchboards As Groups.BasicContainer(Of Primitives.CircuitOM), Optional ByVal _finish As Boolean = True)

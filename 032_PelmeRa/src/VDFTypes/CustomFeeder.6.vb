@@ -1022,9 +1022,9 @@ Namespace VDFTypes
 
             ' A circuit on a single phase A, B or C moves by one slot. Any other phase moves the
             ' three-slot group.
-            Dim _ph As Elements.Phase = _find_phase(ref.TreeNode)
+            Dim _ph As ElectricalOMCommon.Elements.Phase = _find_phase(ref.TreeNode)
 
-            If _ph = Elements.Phase.Phase_A OrElse _ph = Elements.Phase.Phase_B OrElse _ph = Elements.Phase.Phase_C Then
+            If _ph = ElectricalOMCommon.Elements.Phase.Phase_A OrElse _ph = ElectricalOMCommon.Elements.Phase.Phase_B OrElse _ph = ElectricalOMCommon.Elements.Phase.Phase_C Then
 
                 _shift_devices_down_single_phase(index, side)
 

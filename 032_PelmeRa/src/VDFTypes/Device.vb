@@ -19,6 +19,9 @@ Namespace VDFTypes
         Inherits CustomFigure
         Implements ISerializable
         Public _module As UInteger
+        ''' <summary>Scales the symbol once it is filled; a device without its own scaling does nothing.</summary>
+        Public Delegate Sub _rescaler()
+        <NonSerialized()> Protected nm As _rescaler = AddressOf _do_nothing
         Public _external As Boolean
         Protected _extent As Double
         Protected _extent_set As Boolean

@@ -44,7 +44,7 @@ Partial Public Class FeederPair
         ' phase_constant.
         If _ph_string Is Nothing Then
             Dim _phase = ref.Phase
-            If _phase = Elements.Phase.L1 OrElse _phase = Elements.Phase.L2 OrElse _phase = Elements.Phase.L3 Then
+            If _phase = ElectricalOMCommon.Elements.Phase.L1 OrElse _phase = ElectricalOMCommon.Elements.Phase.L2 OrElse _phase = ElectricalOMCommon.Elements.Phase.L3 Then
                 phase_constant = True
                 ' Phase-phase boards that are not transformers use their combined phase-phase
                 ' string instead of a single phase label.
@@ -52,11 +52,11 @@ Partial Public Class FeederPair
                     _ph_string = CType(ref.TreeNode, DistributionBoard).PhPhString
                 Else
                     Select Case _phase
-                        Case Elements.Phase.L1
+                        Case ElectricalOMCommon.Elements.Phase.L1
                             _ph_string = GetPhaseLabelL1()
-                        Case Elements.Phase.L2
+                        Case ElectricalOMCommon.Elements.Phase.L2
                             _ph_string = GetPhaseLabelL2()
-                        Case Elements.Phase.L3
+                        Case ElectricalOMCommon.Elements.Phase.L3
 
                             _ph_string = GetPhaseLabelL3()
                     End Select
@@ -68,7 +68,7 @@ Partial Public Class FeederPair
             Dim _node = CType(_circuit.TreeNode, element)
             With _node
                 If _group.Small3ph Then
-                    If _circuit.Phase = Elements.Phase.LTP Then
+                    If _circuit.Phase = ElectricalOMCommon.Elements.Phase.LTP Then
                         Dim _adj = False
                         ' Indices at or above _number_ways belong to side two, and the facing way
                         ' is at the same position minus _number_ways. Side one looks the other
@@ -76,14 +76,14 @@ Partial Public Class FeederPair
                         If _w_index >= _number_ways Then
                             Dim _c2 = _group._circuit_extended(_w_index - _number_ways, False)
                             If _c2 IsNot Nothing Then
-                                If _c2.Phase = Elements.Phase.LTP Then
+                                If _c2.Phase = ElectricalOMCommon.Elements.Phase.LTP Then
                                     _adj = True
                                 End If
                             End If
                         Else
                             Dim _c2 = _group._circuit_extended(_w_index + _number_ways, False)
                             If _c2 IsNot Nothing Then
-                                If _c2.Phase = Elements.Phase.LTP Then
+                                If _c2.Phase = ElectricalOMCommon.Elements.Phase.LTP Then
                                     _adj = True
                                 End If
                             End If
@@ -205,18 +205,18 @@ Partial Public Class FeederPair
             Dim _ph_string As String = Nothing
             Dim _panel_or_input_draw As LabelRectangle
             Dim _way_label As String
-            If _ph = Elements.Phase.L1 OrElse _ph = Elements.Phase.L2 OrElse _ph = Elements.Phase.L3 Then
+            If _ph = ElectricalOMCommon.Elements.Phase.L1 OrElse _ph = ElectricalOMCommon.Elements.Phase.L2 OrElse _ph = ElectricalOMCommon.Elements.Phase.L3 Then
                 phase_constant = True
                 If TypeOf ref.TreeNode Is DistributionBoard AndAlso CType(ref.TreeNode, DistributionBoard).IsPhPh AndAlso (Not CType(ref.TreeNode, DistributionBoard).IsTransformer) Then
                     _ph_string = CType(ref.TreeNode, DistributionBoard).PhPhString
                 Else
 
                     Select Case _ph
-                        Case Elements.Phase.L1
+                        Case ElectricalOMCommon.Elements.Phase.L1
                             _ph_string = GetPhaseLabelL1()
-                        Case Elements.Phase.L2
+                        Case ElectricalOMCommon.Elements.Phase.L2
                             _ph_string = GetPhaseLabelL2()
-                        Case Elements.Phase.L3
+                        Case ElectricalOMCommon.Elements.Phase.L3
                             _ph_string = GetPhaseLabelL3()
                     End Select
                 End If
@@ -240,12 +240,12 @@ Partial Public Class FeederPair
                     Dim _i_m = _i
                     Dim _circuit = _group._circuit_extended(_i_m, False)
                     If _circuit IsNot Nothing Then
-                        If _circuit.Phase = Elements.Phase.LTP Then
+                        If _circuit.Phase = ElectricalOMCommon.Elements.Phase.LTP Then
                             Dim _adj = False
 
                             Dim _c2 = _group._circuit_extended(_i_m + _number_ways, False)
                             If _c2 IsNot Nothing Then
-                                If _c2.Phase = Elements.Phase.LTP Then
+                                If _c2.Phase = ElectricalOMCommon.Elements.Phase.LTP Then
                                     _adj = True
                                 End If
                             End If

@@ -298,7 +298,7 @@ Namespace VDFTypes
         ''' inverse of the device's ECS, then turned to this feeder's orientation. The device's
         ''' group must be a LayoutOM.
         ''' </summary>
-        Public Overridable Sub _make_same_ecs(_feeder As BaseShape, Optional side As FeederSide = FeederSide.One) Implements MixedComponent._make_same_ecs, Primitives.MixedComponent._make_same_ecs
+        Public Overridable Sub _make_same_ecs(_feeder As BaseShape, Optional side As FeederSide = FeederSide.One) Implements MixedComponent._make_same_ecs
             Dim _inverse As Matrix = _feeder.ECSMatrix.GetInvertion
 
             ' Cloned so that clearing the offset does not change this feeder's own matrix.
@@ -367,7 +367,7 @@ Namespace VDFTypes
         ''' group and this feeder has a group. It moves the device's circuit so its connection point
         ''' lands on way u, then records a cable from the way to the device's entry point.
         ''' </summary>
-        Public Overridable Sub _place_extension(_feeder As BaseShape, u As UInt32, Optional side As FeederSide = FeederSide.One) Implements MixedComponent._place_extension, Primitives.MixedComponent._place_extension
+        Public Overridable Sub _place_extension(_feeder As BaseShape, u As UInt32, Optional side As FeederSide = FeederSide.One) Implements MixedComponent._place_extension
 
             Call _check_undo()
 
@@ -478,7 +478,7 @@ Namespace VDFTypes
 
             Dim _device_breadth As Double = _func_get_breadth(CType(_device, CustomFeeder)._box_for_extent)
 
-            Dim _phase As Elements.Phase = CType(_device.ref, CircuitOM).Phase
+            Dim _phase As ElectricalOMCommon.Elements.Phase = CType(_device.ref, CircuitOM).Phase
 
             _breadth += (_device_breadth + _padding)
 
@@ -493,9 +493,9 @@ Namespace VDFTypes
 
                 Dim _left As Double = _mps._result_left(Me)
                 Dim _right As Double = _mps._result_right(Me)
-                If _phase = Elements.Phase.R _
-                            OrElse _phase = Elements.Phase.S _
-                            OrElse _phase = Elements.Phase.T Then
+                If _phase = ElectricalOMCommon.Elements.Phase.R _
+                            OrElse _phase = ElectricalOMCommon.Elements.Phase.S _
+                            OrElse _phase = ElectricalOMCommon.Elements.Phase.T Then
 
                     Dim _way_width_half As Double = _way_width / 2
 
@@ -561,9 +561,9 @@ Namespace VDFTypes
                 End If
             Else
 
-                If _phase = Elements.Phase.R _
-                           OrElse _phase = Elements.Phase.S _
-                           OrElse _phase = Elements.Phase.T Then
+                If _phase = ElectricalOMCommon.Elements.Phase.R _
+                           OrElse _phase = ElectricalOMCommon.Elements.Phase.S _
+                           OrElse _phase = ElectricalOMCommon.Elements.Phase.T Then
 
                     Dim _way_width_half As Double = _way_width / 2
 
@@ -613,9 +613,9 @@ Namespace VDFTypes
                 ' Here _is_three_phase stays True when the device's phase is R, S or T, or when it
                 ' has no ref.
                 If _device_ref IsNot Nothing _
-                  AndAlso Not (_device_ref.Phase = Elements.Phase.R _
-                                    Or _device_ref.Phase = Elements.Phase.S _
-                                    Or _device_ref.Phase = Elements.Phase.T) _
+                  AndAlso Not (_device_ref.Phase = ElectricalOMCommon.Elements.Phase.R _
+                                    Or _device_ref.Phase = ElectricalOMCommon.Elements.Phase.S _
+                                    Or _device_ref.Phase = ElectricalOMCommon.Elements.Phase.T) _
                   Then
                     _is_three_phase = False
                 End If
@@ -658,7 +658,7 @@ Namespace VDFTypes
             Dim _device As BaseShape
 
             Dim _last_device As BaseShape
-            Dim _last_phase As Elements.Phase
+            Dim _last_phase As ElectricalOMCommon.Elements.Phase
             Dim _last_index As Int32
             Dim _last_is_transformer As Boolean
 
@@ -681,7 +681,7 @@ Namespace VDFTypes
             Dim _adjust_extension_width As Double = 1
             If TypeOf _ms.Internal Is MotorStarter Then
                 _small_three_phase = False
-                If CType(_ms, CircuitOM).Phase <> Elements.Phase._3Phase Then
+                If CType(_ms, CircuitOM).Phase <> ElectricalOMCommon.Elements.Phase._3Phase Then
                     _adjust_extension_width = 1.85
                 End If
             End If
@@ -762,14 +762,14 @@ Namespace VDFTypes
 
                                 If _ms._circuit(_index_TEMP) IsNot Nothing Then
 
-                                    If _ms._circuit(_index_TEMP).Phase = Elements.Phase._3Phase Then
+                                    If _ms._circuit(_index_TEMP).Phase = ElectricalOMCommon.Elements.Phase._3Phase Then
                                         Dim _allow_multiplier As Boolean = True
 
                                         If _pair Then
                                             _allow_multiplier = False
                                             Dim _next_single As CircuitOM = _ms._circuit(i + _number_ways)
 
-                                            If _next_single IsNot Nothing AndAlso _next_single.Phase = Elements.Phase._3Phase Then
+                                            If _next_single IsNot Nothing AndAlso _next_single.Phase = ElectricalOMCommon.Elements.Phase._3Phase Then
                                                 _allow_multiplier = True
                                             End If
                                         End If
@@ -811,7 +811,7 @@ Namespace VDFTypes
 
                 _last_is_transformer = True
                 _last_index = i
-                _last_phase = CType(_device.ref.Phase, Elements.Phase)
+                _last_phase = CType(_device.ref.Phase, ElectricalOMCommon.Elements.Phase)
                 ' The index is passed by reference, so this loop skips the extra slots a
                 ' multi-slot device has already filled.
                 Call _generate_extension_breadth(i, _device, _breadths, _breadth, _func_get_breadth)
@@ -851,13 +851,13 @@ Namespace VDFTypes
                                 If _db.Nodes.Count > _index_TEMP _
                                     AndAlso _db.Nodes.Item(_index_TEMP).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare _
                                     AndAlso CType(_db.Nodes.Item(_index_TEMP), spare).OccupiedBySwitchboard _
-                                    AndAlso CType(CType(_db.Nodes.Item(_index_TEMP), spare).Switchboard, SwitchBoardOM).Phase = Elements.Phase._3Phase Then
+                                    AndAlso CType(CType(_db.Nodes.Item(_index_TEMP), spare).Switchboard, SwitchBoardOM).Phase = ElectricalOMCommon.Elements.Phase._3Phase Then
 
                                     Dim _allow_multiplier As Boolean = True
 
                                     If _pair Then
                                         _allow_multiplier = False
-                                        If _ms._circuit(j + _number_ways) IsNot Nothing AndAlso _ms._circuit(j + _number_ways).Phase = Elements.Phase._3Phase Then
+                                        If _ms._circuit(j + _number_ways) IsNot Nothing AndAlso _ms._circuit(j + _number_ways).Phase = ElectricalOMCommon.Elements.Phase._3Phase Then
                                             _allow_multiplier = True
                                         End If
                                     End If
@@ -894,7 +894,7 @@ Namespace VDFTypes
                 ' When the last way counted was an attached device, or a three-phase device sits
                 ' on the third-from-last way, its trailing padding and half the single-source
                 ' label are taken back. The label trim below is then skipped.
-                If Not _dynamic_breadth OrElse (_last_phase = Elements.Phase._3Phase AndAlso _last_index = _number_ways - 3) Then
+                If Not _dynamic_breadth OrElse (_last_phase = ElectricalOMCommon.Elements.Phase._3Phase AndAlso _last_index = _number_ways - 3) Then
                     _breadth -= _padding
                     If TypeOf _last_device Is MultiPowerSource Then
                         Dim _mps As MultiPowerSource = CType(_last_device, MultiPowerSource)
