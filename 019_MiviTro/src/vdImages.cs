@@ -1,4 +1,4 @@
-using System;using System.ComponentModel;using System.Collections;using System.Collections.Generic;using System.Text;using MiviTro.Professional.Constants;using System.Reflection;using MiviTro.Geometry;using MiviTro.Serialize;using MiviTro.Generics;using MiviTro.Professional.vdObjects;using MiviTro.Professional.vdPrimaries;using MiviTro.Professional.Utilities;using MiviTro.Professional.Exceptions;using System.Runtime.InteropServices;using MiviTro.Annotations;using System.Collections.Concurrent;namespace MiviTro.Professional.vdCollections{[TypeConverter]
+using System;using System.ComponentModel;using System.Collections;using System.Collections.Generic;using System.Text;using MiviTro.Professional.Constants;using System.Reflection;using MiviTro.Geometry;using MiviTro.Serialize;using MiviTro.Generics;using MiviTro.Professional.vdObjects;using MiviTro.Professional.vdPrimaries;using MiviTro.Professional.Utilities;using MiviTro.Professional.Exceptions;using System.Runtime.InteropServices;using System.Collections.Concurrent;namespace MiviTro.Professional.vdCollections{[TypeConverter]
 [Editor(typeof(MiviTro.Generics.vdCollectionDialogEditor), typeof(System.Drawing.Design.UITypeEditor))]
 [GlobalizedCategory("Collections")]
 [ComVisible(true)]
@@ -6,7 +6,7 @@ using System;using System.ComponentModel;using System.Collections;using System.C
 [ComDefaultInterface(typeof(IvdImages))]
 [Guid("1B4E5E25-5E17-43C5-988E-7B40FDA42893")]
 public sealed class vdImages:vdBaseObject,IvdObjectCollection,IvdObjectCollectionAddItem,IItemTypeCollection,IvdImages,IvdCollectionMove
-{
+{public const string classname = "vdImages";
     /// <summary>
     /// Name lookup goes through vdStringEqualityComparer, so what counts as a duplicate name is up
     /// to that comparer; mdictionaryid keys the same items by Id.

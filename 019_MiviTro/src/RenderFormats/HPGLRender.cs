@@ -399,7 +399,7 @@ namespace RenderFormats
          pl.Points.AddRange(pts);
          pl.Points.makeClosed();
          hatch.Childs.AddItem(pl);
-         hatch.operationFlag.AddItem(GpcWrapper.ClippingOperation.Union);
+         hatch.operationFlag.AddItem(MiviTro.Geometry.GpcWrapper.ClippingOperation.Union);
          hatch.DrawSolidChilds(this);
          PopMatrix();
       }

@@ -553,7 +553,7 @@ namespace RenderFormats
                     MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(MiviTro.DrawElements.grPatternLine), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
                     MiviTro.DrawElements.grPatternLines items1 = (MiviTro.DrawElements.grPatternLines)obj;
                     for (int i = 0; i < items.Count; i++)
-                        items1.Add(items[i]);
+                        items1.Add((MiviTro.DrawElements.grPatternLine)items[i]);
                     return;
                 }
 
@@ -1762,27 +1762,27 @@ namespace RenderFormats
                         switch (value)
                         {
                             case "DEC":
-                                mdimstyle.lunits.UType = MiviTro.Geometry.LUnits.LUnitType.lu_Decimal;
+                                mdimstyle.DimLunit = MiviTro.Geometry.LUnits.LUnitType.lu_Decimal;
                                 break;
                             case "ENG":
-                                mdimstyle.lunits.UType = MiviTro.Geometry.LUnits.LUnitType.lu_Engineering;
+                                mdimstyle.DimLunit = MiviTro.Geometry.LUnits.LUnitType.lu_Engineering;
                                 break;
                             case "ARC":
-                                mdimstyle.lunits.UType = MiviTro.Geometry.LUnits.LUnitType.lu_Architectural;
+                                mdimstyle.DimLunit = MiviTro.Geometry.LUnits.LUnitType.lu_Architectural;
                                 break;
                             case "FRAC":
-                                mdimstyle.lunits.UType = MiviTro.Geometry.LUnits.LUnitType.lu_Fractional;
+                                mdimstyle.DimLunit = MiviTro.Geometry.LUnits.LUnitType.lu_Fractional;
                                 break;
                             case "SC":
-                                mdimstyle.lunits.UType = MiviTro.Geometry.LUnits.LUnitType.lu_Scientific;
+                                mdimstyle.DimLunit = MiviTro.Geometry.LUnits.LUnitType.lu_Scientific;
                                 break;
                         }
                         break;
                     case "SZEROS":
                         if (value == "1")
-                            mdimstyle.lunits.ZerosSuppression = MiviTro.Geometry.LUnits.LZeroSuppression.DecimalAll;
+                            mdimstyle.DimZin = MiviTro.Geometry.LUnits.LZeroSuppression.DecimalAll;
                         else
-                            mdimstyle.lunits.ZerosSuppression = MiviTro.Geometry.LUnits.LZeroSuppression.None;
+                            mdimstyle.DimZin = MiviTro.Geometry.LUnits.LZeroSuppression.None;
                         break;
                     case "LINECOLOR":
                         if (value != null)

@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.Reflection;
@@ -1625,7 +1625,7 @@ namespace RenderFormats
 						WritePropertyValue(mExtraPropertyNames.HatchAngle, ang, null, null, null);
 					if (scale != 1)
 						WritePropertyValue(mExtraPropertyNames.HatchScale, scale, null, null, null);
-					if (hatch.gradientTypeProp != GradientShadeTypeEnum.Solid)
+					if (hatch.gradientTypeProp != vdGdiPenStyle.GradientType.None)
 						WritePropertyValue(mExtraPropertyNames.gradientTypeProp, hatch.gradientTypeProp, null, null, null);
 					if (hatch.gradientColor2.IsColorIndexOrTrueColor)
 						WritePropertyValue(mExtraPropertyNames.gradientColor2, hatch.gradientColor2.SystemColor, null, null, null);
@@ -1824,7 +1824,7 @@ namespace RenderFormats
 					{
 						vdArray<gPoints> bordersContainer;
 						vdArray<gPoints> outLines;
-						vdArray<GpcWrapper.ClippingOperation> opers;
+						vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation> opers;
 
 						// Hatch geometry is computed with the default hatching method. Afterwards
 						// the original mode is restored and the hatch updated again, so the
@@ -2602,7 +2602,7 @@ namespace RenderFormats
 								vdshapesegment seg = new vdshapesegment();
 
 								shape.Segments.AddItem(seg);
-								if (spl.mSplineFlag != vdSplineFlag.StandardSpline)
+								if (spl.mSplineFlag != MiviTro.DrawElements.grSPline.SplineFlag.None)
 								{
 									seg.Flag = vdshapesegment.segmentflag.Bezier;
 								}
@@ -2879,7 +2879,7 @@ namespace RenderFormats
 
 				ttffiles = new Dictionary<string, string>();
 
-				foreach (var item in MiviTro.Professional.vdObjects.vdDocument.GetTTFFileNames())
+				foreach (var item in MiviTro.Render.grTextStyle.GetTTFFileNames())
 				{
 					string fullfile = Path.Combine(Directory.GetParent(Environment.GetFolderPath(Environment.SpecialFolder.System)).FullName, "Fonts") + "\\" + item.Value;
 

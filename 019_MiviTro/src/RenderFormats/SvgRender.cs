@@ -8,10 +8,7 @@ using System.IO;
 using System.Runtime.InteropServices;
 using System.Text;
 using System.Xml;
-using RenderFormats.Resources;
 using MiviTro.Actions;
-using MiviTro.Algorithms;
-using MiviTro.Collections;
 using MiviTro.Serialize;
 using MiviTro.DrawElements;
 using MiviTro.Geometry;
@@ -851,7 +848,7 @@ namespace RenderFormats
                 vdRender.PolygonType ptype = vdRender.PolygonType.Simple;
                 if (!SectionClipPoints(ref pts, ref ptype, true))
                     return;
-                PushClipPerigram(CurrentMatrix, pts, GpcWrapper.ClippingOperation.Intersection);
+                PushClipPerigram(CurrentMatrix, pts, MiviTro.Geometry.GpcWrapper.ClippingOperation.Intersection);
                 restoreclip = true;
             }
             WriteStartElement("image");

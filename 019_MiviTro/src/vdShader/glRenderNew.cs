@@ -5,8 +5,7 @@ using MiviTro.Actions;
 using MiviTro.Generics;
 using MiviTro.Geometry;
 using MiviTro.Render;
-using MiviTro.Render.OpenGL;
-using MiviTro.Render.vdglTypes;
+using static MiviTro.Render.vdglTypes;
 
 namespace vdShader
 {
@@ -34,7 +33,7 @@ namespace vdShader
         }
         void ClearList(vdArray<IBufferWrapper> item)
         {
-            foreach (var i in item)
+            foreach (IBufferWrapper i in item)
             {
                 i.Free();
             }

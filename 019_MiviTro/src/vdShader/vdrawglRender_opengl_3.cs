@@ -4,7 +4,6 @@ using MiviTro.Render;
 using MiviTro.Serialize;
 using static MiviTro.Render.vdgl;
 using static MiviTro.Render.vdglTypes;
-using MiviTro.Render.OpenGL;
 using System.Windows.Forms;
 
 namespace vdShader

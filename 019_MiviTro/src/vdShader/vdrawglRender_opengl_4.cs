@@ -1,6 +1,5 @@
 using System;
 using MiviTro.Render;
-using MiviTro.Render.OpenGL;
 
 namespace vdShader
 {
@@ -43,7 +42,7 @@ namespace vdShader
         {
             base.OnImageBind(image, materialFlag);
             // Custom flag 4 is on only while an image is bound after the base bind.
-            if (mIsLockGL) OpenGLImports.GLShaders.LightShades.SetCustomFlag(4, mActiveBindImage != nint.Zero);
+            if (mIsLockGL) OpenGLImports.GLShaders.LightShades.SetCustomFlag(4, mActiveBindImage != IntPtr.Zero);
         }
 
         public override void DrawLight(object sender, IRenderingLight light)

@@ -1,7 +1,6 @@
 using System;
 using System.Runtime.InteropServices;
 using MiviTro.Geometry;
-using SimpleXML;
 using MiviTro.Render;
 using MiviTro.Serialize;
 using System.Windows.Forms;

@@ -101,7 +101,7 @@ namespace MiviTro.Actions
                 // that does not land on a snap point is ignored instead of finishing.
                 if ((AcceptedPoints & AcceptedPointsFlag.OsnapsOnly) == AcceptedPointsFlag.OsnapsOnly && SupportOsnaps)
                     if ((m & OsnapMode.DISABLE) != OsnapMode.DISABLE)
-                        if (m != OsnapMode.None)
+                        if (m != OsnapMode.NONE)
                             if (!HasOsnapPoint)
                                 return;
                 FinishAction(this);
@@ -146,7 +146,7 @@ namespace MiviTro.Actions
 
 			if ((AcceptedPoints&AcceptedPointsFlag.OsnapsOnly)==AcceptedPointsFlag.OsnapsOnly && this.SupportOsnaps)
 				if ((m & OsnapMode.DISABLE)!=OsnapMode.DISABLE)
-					if (m!=OsnapMode.None)
+					if (m!=OsnapMode.NONE)
 						if(!this.HasOsnapPoint)
 							return;
 				

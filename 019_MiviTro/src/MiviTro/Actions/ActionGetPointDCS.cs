@@ -4,7 +4,6 @@ using MiviTro.Render;
 using MiviTro.Geometry;
 using System.Runtime.InteropServices;
 using MiviTro.Serialize;
-using SimpleXML;
 
 namespace MiviTro.Actions
 {

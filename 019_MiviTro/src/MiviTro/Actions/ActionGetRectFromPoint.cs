@@ -3,7 +3,6 @@ namespace MiviTro.Actions
     using System;
     using System.Runtime.InteropServices;
     using MiviTro.DrawElements;
-    using MiviTro.FormulaLib;
     using MiviTro.Geometry;
     using MiviTro.Render;
 

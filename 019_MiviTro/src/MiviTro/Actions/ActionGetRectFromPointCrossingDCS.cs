@@ -1,7 +1,6 @@
 using MiviTro.Geometry;
 using MiviTro.Render;
 using MiviTro.Serialize;
-using SimpleXML;
 
 namespace MiviTro.Actions
 {

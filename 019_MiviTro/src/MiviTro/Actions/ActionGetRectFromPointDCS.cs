@@ -4,7 +4,6 @@ using System.Windows.Forms;
 using MiviTro.Render;
 using MiviTro.Serialize;
 using System.Runtime.InteropServices;
-using SimpleXML;
 using System.Drawing;
 
 namespace MiviTro.Actions

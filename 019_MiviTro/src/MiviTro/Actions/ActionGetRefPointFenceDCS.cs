@@ -3,7 +3,6 @@ using System.Runtime.InteropServices;
 using MiviTro.Geometry;
 using MiviTro.Render;
 using MiviTro.Serialize;
-using SimpleXML;
 
 using System.Drawing;
 
@@ -24,7 +23,7 @@ namespace MiviTro.Actions
         bool mbclose;
         bool mbiscrossing;
 
-        public ActionGetRefPointFenceDCS(gPoints pts, bool bclose, bool biscrossing, bool UseTransparentFill)
+        public ActionGetRefPointFenceDCS(gPoints pts, bool bclose, bool biscrossing, bool UseTransparentFill = false)
             : base(UseTransparentFill)
         {
             mPOINTS = pts;

@@ -2,7 +2,6 @@ using System;
 using MiviTro.Geometry;
 using MiviTro.Serialize;
 using MiviTro.Render;
-using MiviTro.Render.RenderSelect;
 using MiviTro.DrawElements;
 using MiviTro.WinMessages;
 using MiviTro.Professional.Actions;
@@ -577,6 +576,16 @@ namespace MiviTro.Actions
         {
             get { return mOsnapCrossPointsAddvalue; }
             set { mOsnapCrossPointsAddvalue = value; }
+        }
+
+        static int mLastId = 0;
+        readonly int mId = System.Threading.Interlocked.Increment(ref mLastId);
+        /// <summary>
+        /// A number that tells this action apart from every other action created in the program.
+        /// </summary>
+        public int Id
+        {
+            get { return mId; }
         }
 
         /// <summary>
@@ -1312,7 +1321,7 @@ namespace MiviTro.Actions
                 // with the world matrix and then drawn in view space.
                 Matrix m = Render.CurrentMatrix;
                 Render.PushToViewMatrix();
-                vdColor tempOsnapColor = Render.Palette.Forground;
+                System.Drawing.Color tempOsnapColor = Render.Palette.Forground;
                 Render.PushPenstyle(tempOsnapColor, 0.0);
                 foreach (OsnapPoint itemx in TemporaryOsnaps)
                     DrawTemporaryOsnap(itemx, size, m);
@@ -1327,7 +1336,7 @@ namespace MiviTro.Actions
 
                 Matrix m = Render.CurrentMatrix;
                 Render.PushToViewMatrix();
-                vdColor tempOsnapColor = Render.Palette.Forground;
+                System.Drawing.Color tempOsnapColor = Render.Palette.Forground;
                 Render.PushPenstyle(tempOsnapColor, 0.0);
                 foreach (OsnapPoint itemx in ExtensionMarks)
                     DrawTemporaryOsnap(itemx, size, m);
@@ -2690,7 +2699,7 @@ namespace MiviTro.Actions
                     // dispatch ends the loop without waiting for one more message.
                     while (m_Started)//Application.DoEvents(), like win32 version but when no events are in queue
                     {
-                        if (!MessageManager.PeekMessage(ref msg, 0, 0, 0, (uint)MessageManager.PeekMessageFlags.PM_REMOVE))
+                        if (!MessageManager.PeekMessage(ref msg, IntPtr.Zero, 0, 0, 1))
                         {
                             if (!m_Started) break;
                             MessageManager.WaitMessage(); //wait while it recieves at least 1 message, then block
@@ -2850,7 +2859,7 @@ namespace MiviTro.Actions
 
                 double ang1 = Geometry.Consts.HalfPI;
                 double ang2 = 0;
-                if (Render.SnapStyle != vdSnapMode.Normal)
+                if (Render.SnapStyle != vdRender.VdConstSnapStyle.Standard)
                 {
 
                     switch (Render.SnapIso)

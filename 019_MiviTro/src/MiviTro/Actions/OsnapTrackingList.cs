@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using MiviTro.Generics;
 using MiviTro.Geometry;
 using MiviTro.Render;
@@ -27,6 +27,11 @@ namespace MiviTro.Actions
         public OsnapTrackingList()
         {
 
+        }
+
+        public OsnapTrackingList(int capacity)
+            : base(capacity)
+        {
         }
 
         /// <summary>

@@ -9,6 +9,7 @@ namespace MiviTro.DrawElements
     /// </summary>
     public class grFaceRecords : vdArray<grFaceRecord>
     {
+        public const string classname = "grFaceRecords";
         /// <summary>
         /// Initializes a new instance of grFaceRecords.
         /// </summary>
@@ -162,6 +163,7 @@ namespace MiviTro.DrawElements
     /// </summary>
     public sealed class grSolids : vdArray<grSolid>
     {
+        public const string classname = "grSolids";
         /// <summary>
         /// Initializes a new instance of grSolids.
         /// </summary>

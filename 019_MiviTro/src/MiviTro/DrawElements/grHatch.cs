@@ -3,7 +3,6 @@ using MiviTro.Generics;
 using MiviTro.Geometry;
 using MiviTro.Render;
 using System.Collections.Generic;
-using static MiviTro.Geometry.GpcWrapper;
 using System.Drawing;
 
 namespace MiviTro.DrawElements

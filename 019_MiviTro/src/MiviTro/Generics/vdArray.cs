@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Collections;
 using System.ComponentModel;
 using System.Drawing;
@@ -131,7 +131,7 @@ namespace MiviTro.Generics
     /// </summary>
     ///<log date="17/10/2005">Creation Date</log>
     [Editor(typeof(vdCollectionDialogEditor), typeof(System.Drawing.Design.UITypeEditor))]
-    public class vdArray<T> : BaseObject, IEnumerable, IVDSerialise, IListPosition, IvdArray
+    public class vdArray<T> : BaseObject, IEnumerable, System.Collections.Generic.IEnumerable<T>, IVDSerialise, IListPosition, IvdArray
     {
         /// <summary>
         /// Only the first _size slots are live items; the rest of the array is spare capacity.
@@ -154,7 +154,7 @@ namespace MiviTro.Generics
         /// Captures the backing array and the size when created. Items appended later are not
         /// visited, and a growth that replaces the array leaves it reading the old one.
         /// </summary>
-        internal struct Enumerator : IEnumerator
+        internal struct Enumerator : System.Collections.Generic.IEnumerator<T>
         {
             vdArray<T> list;
             T[] items;
@@ -180,6 +180,9 @@ namespace MiviTro.Generics
             void System.Collections.IEnumerator.Reset()
             {
                 index = -1;
+            }
+            public void Dispose()
+            {
             }
             public T Current
             {
@@ -234,7 +237,7 @@ namespace MiviTro.Generics
         /// <para>ctor.</para>
         /// </summary>
         ///<param name="items">Array of items.</param>
-        public vdArray(T[] items)
+        public vdArray(params T[] items)
         {
             if (items == null)
                 return;
@@ -897,7 +900,12 @@ namespace MiviTro.Generics
         /// <para>Returns an Enumerator in order to iterate all the array items.</para>
         /// <para>Επιστρέφει ένα Enumerator για να επαναληφθούν όλα τα items τι συλλογής.</para>
         /// </summary>
-        public IEnumerator GetEnumerator()
+        public System.Collections.Generic.IEnumerator<T> GetEnumerator()
+        {
+            return new Enumerator(this);
+        }
+
+        IEnumerator IEnumerable.GetEnumerator()
         {
             return new Enumerator(this);
         }

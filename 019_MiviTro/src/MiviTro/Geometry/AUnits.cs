@@ -12,6 +12,7 @@ namespace MiviTro.Geometry
 	[ComVisible(true), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(IAUnits)), Guid("FD5D182C-DA4F-4874-97AE-A5805C4D784B")]
 	public class AUnits: BaseObject, IVDSerialise,ICloneable,IAUnits,IFromString
 	{
+	    public const string classname = "AUnits";
 		#region Constructors
 
 

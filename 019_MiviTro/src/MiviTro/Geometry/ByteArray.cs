@@ -25,6 +25,7 @@ namespace MiviTro.Geometry
 			MiviTro.Serialize.IVDSerialise, System.ICloneable, IByteArray, IvdValueTypeCollection,
 			IListAdd, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection
 	{
+	    public const string classname = "ByteArray";
 		vdArray<byte> mList = new vdArray<byte>();
 
 		/// <summary>

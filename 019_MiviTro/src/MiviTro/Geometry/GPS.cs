@@ -7,7 +7,6 @@ using MiviTro.Generics;
 using MiviTro.Serialize;
 using System.Windows.Forms.Design;
 using System.ComponentModel;
-using Activator = MiviTro.Serialize.Activator;
 namespace MiviTro.Geometry
 {
 	#region GPS class
@@ -265,6 +264,7 @@ namespace MiviTro.Geometry
 		[TypeConverter(typeof(vdBaseObjectExpandableObjectConverter))]
 		public class GPS_POSITION:IGPS_POSITION,IFromString
 		{
+		    public const string classname = "GPS_POSITION";
 			double _lat;
 			double _lon;
 
@@ -463,6 +463,7 @@ namespace MiviTro.Geometry
 		ComDefaultInterface(typeof(IGPS_MAP))]
 		public class GPS_MAP:IGPS_MAP,IFromString
 		{
+		    public const string classname = "GPS_MAP";
 			
 			#region Init methods
 			/// <summary>

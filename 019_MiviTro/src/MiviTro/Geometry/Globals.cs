@@ -53,6 +53,17 @@ namespace MiviTro.Geometry
 		/// 2*PI; full angle in radians.
 		/// </summary>
 		public const double VD_TWOPI = 6.2831853071796;
+		/// <summary>Pi / 2 (the same as HALF_PI).</summary>
+		public const double HalfPI = HALF_PI;
+		public const double HalfPi = HALF_PI;
+		/// <summary>2 Pi (the same as VD_TWOPI).</summary>
+		public const double TwoPI = VD_TWOPI;
+		/// <summary>2 Pi (the same as VD_TWOPI).</summary>
+		public const double TwoPi = VD_TWOPI;
+		/// <summary>The tolerance below which two lengths count as equal (VD_ZERO8).</summary>
+		public const double Epsilon = VD_ZERO8;
+		/// <summary>Degrees to radians: multiply an angle in degrees by it.</summary>
+		public const double DegToRadFactor = VD_PI_OVER_180;
 		/// <summary>
 		/// 270 degree angle in radians.
 		/// </summary>
@@ -1314,7 +1325,7 @@ namespace MiviTro.Geometry
 
 		public static gPoint getCircleCenFrom3Pts(gPoint p1, gPoint p2, gPoint p3)
 		{
-			Apollonius ap;
+			Apollonius.ApolloniusCircle ap;
 			ap = Apollonius.PPP(p1, p2, p3);
 			return ap.Center;
 		}
@@ -2079,6 +2090,11 @@ namespace MiviTro.Geometry
 
 
 			return false;
+		}
+
+		public static bool AreEqual(double val1, double val2)
+		{
+			return AreEqual(val1, val2, DefaultLinearEquality);
 		}
 
 		public static bool AreEqual(double val1, double val2, double eq)

@@ -15,6 +15,7 @@ namespace MiviTro.Geometry {
     [Guid("C6C59B29-E759-452D-A0FE-14BB05179D72")]
     public class GlobalsInterRop : IGlobalsInterRop
     {
+        public const string classname = "GlobalsInterRop";
         #region Constructor
         /// <summary>
         /// Public parameterless constructor is required so COM clients can create the class. It

@@ -1,6 +1,4 @@
 using System;
-using MiviTro.SqlSupport;
-using MiviTro.Geometry.PlineOperations;
 using System.Runtime.InteropServices;
 
 namespace MiviTro.Geometry
@@ -116,7 +114,7 @@ namespace MiviTro.Geometry
 		/// The settings below also change how intersections are computed.
 		/// </summary>
 		MiviTro.Geometry.Matrix IntersectionViewMatrix {get;set;}
-		AdvancedAlgorithm UseAdvancedAlgorithm{get;set;}
+		PlineOperations.AdvancedAlgorithm UseAdvancedAlgorithm{get;set;}
 		double DgnComplexStringEquality {get;set;}
 	}
 }

@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Collections;
 using System.ComponentModel;
 using System.Drawing.Design;
@@ -20,6 +20,7 @@ namespace MiviTro.Geometry
     [Serializable, ComVisible(true), ClassInterface(ClassInterfaceType.AutoDual), ComDefaultInterface(typeof(IInt32Array)), TypeConverter(), Guid("C4686290-0E3D-45bf-A73C-191A33CAD3C0"), Editor(typeof(vdCollectionDialogEditorNOSorted), typeof(UITypeEditor))]
     public class Int32Array : BaseObject, IEnumerable, IVDSerialise, ICloneable, IInt32Array, IvdValueTypeCollection, IListAdd, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, ICompareHash
     {
+        public const string classname = "Int32Array";
 
         #region Constructors
         public Int32Array()
@@ -29,6 +30,12 @@ namespace MiviTro.Geometry
         /// <summary>
         /// Constructs an Int32Array object.
         /// </summary>
+        /// <summary>An array holding the one item.</summary>
+        public Int32Array(int item)
+            : this(new int[] { item })
+        {
+        }
+
         public Int32Array(int[] items)
             : this(items, true)
         {

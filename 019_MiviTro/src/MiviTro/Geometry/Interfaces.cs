@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Collections;
 using System.ComponentModel;
 using System.Drawing;
@@ -805,6 +805,8 @@ namespace MiviTro.Geometry
         /// coordinates or still in world coordinates, through ECSMatrix.
         /// </summary>
         bool PointOnThis(gPoint pt,bool IsInECS);
+        gPoint getStartPoint();
+        gPoint getEndPoint();
     }
 
     /// <summary>

@@ -16,6 +16,7 @@ namespace MiviTro.Geometry
     [ComDefaultInterface(typeof(ILUnits))]
     public class LUnits : BaseObject, IVDSerialise, ICloneable, ILUnits, IFromString
     {
+        public const string classname = "LUnits";
         /// <summary>
         /// Represents the types of system units.
         /// </summary>

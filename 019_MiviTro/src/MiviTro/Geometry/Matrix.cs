@@ -19,6 +19,7 @@ namespace MiviTro.Geometry
     [TypeConverter(typeof(vdBaseObjectExpandableObjectConverter))]
     public class Matrix : BaseObject, IVDSerialise, IFromString, ICloneable, IMatrix, ICompareHash
     {
+        public const string classname = "Matrix";
         public static Matrix Identity = new Matrix();
         /// <summary>
         /// Lazily built cache of derived values. Every change to mItems must call

@@ -12,6 +12,7 @@ namespace MiviTro.Geometry
     [Guid("EB4A624A-2BD1-4007-AC48-513993176729")]
     public class OsnapPoint : gPoint, IOsnapPoint
     {
+        public const string classname = "OsnapPoint";
         [ComVisible(true)]
         public enum PointCoordSystem
         {

@@ -14,6 +14,7 @@ namespace MiviTro.Geometry
     [Guid("F4DA3CCC-1FB2-4D22-A4AE-345A66BABA13")]
     public class OsnapPoints : IOsnapPoints, IEnumerable
     {
+        public const string classname = "OsnapPoints";
         /// <summary>
         /// This is the sort order for the snap list. Points come nearest first by their 2D distance
         /// from the origin, with ties broken by mode priority.

@@ -1,7 +1,6 @@
 using System;
 using System.Runtime.InteropServices;
 using MiviTro.Serialize;
-using Activator = MiviTro.Serialize.Activator;
 
 namespace MiviTro.Geometry
 {
@@ -15,6 +14,7 @@ namespace MiviTro.Geometry
     [ComVisible(true)]
     public class Quaternion : BaseObject, IQuaternion
     {
+        public const string classname = "Quaternion";
         /// <summary>
         /// Gets or sets the X component of the Quaternion.
         /// </summary>

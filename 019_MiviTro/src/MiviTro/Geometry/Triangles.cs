@@ -16,6 +16,7 @@ namespace MiviTro.Geometry
     [Guid("BD2817FC-445D-48d6-A468-082387A5DE6C")]
     public class gTriangles : BaseObject, IEnumerable, IVDSerialise, ICloneable, IgTriangles, ICompareHash
     {
+        public const string classname = "gTriangles";
         #region Membership
         /// <summary>
         /// Backing list. Every triangle added through AddItem, Add or InsertAt is stored by
@@ -555,6 +556,7 @@ namespace MiviTro.Geometry
     [Guid("BB5F4012-B1B5-41b4-88C4-A60388E165E5")]
     public class gTriangle : BaseObject, IgTriangle, IFromString, ICloneable, ICompareHash
     {
+        public const string classname = "gTriangle";
         /// <summary>
         /// These getters return the stored gPoint instances, not copies. Changing a returned point
         /// changes this triangle.

@@ -11,6 +11,7 @@ namespace MiviTro.Geometry
 	[ComVisible(true), Guid("001CCB86-EF13-44c2-91B3-334FA2316F60")]
 	public class Vector : gPoint, IVector
 	{
+	    public const string classname = "Vector";
 		/// <summary>
 		/// Builds a unit vector in the XY plane from an angle in radians, measured from +X. The
 		/// angle 0 gives (1,0,0).

@@ -7,7 +7,6 @@ using MiviTro.Serialize;
 using MiviTro.Generics;
 using System.Collections;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Professional.Constants;
 
 namespace MiviTro.Geometry
@@ -19,6 +18,7 @@ namespace MiviTro.Geometry
 	[Guid("C4EC0EED-0B0D-48c5-8BC1-F86CE32C64A1")]
 	public class Vectors : BaseObject, IEnumerable, IVDSerialise, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IVectors
 	{
+	    public const string classname = "Vectors";
 		/// <summary>
 		/// This field is reassigned by every constructor, so the initializer only matters for the
 		/// parameterless path.

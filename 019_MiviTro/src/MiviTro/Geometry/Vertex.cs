@@ -165,6 +165,7 @@ namespace MiviTro.Geometry
 	[ComVisible(true), Guid("A4E03632-33EE-4a58-A2EE-38CB09E269D6")]
 	public class Vertex : gPoint, IVertex
 	{
+	    public const string classname = "Vertex";
 		private double m_Bulge;
 
 		/// <summary>

@@ -10,6 +10,7 @@ namespace MiviTro.Geometry
   [System.ComponentModel.TypeConverterAttribute(typeof(gPointTypeConverter))]
   public class gPoint : Serialize.IVDSerialise, Serialize.IFromString, ICloneable, IgPoint, IDisposable, IComparer<gPoint>
   {
+      public const string classname = "gPoint";
     private double _x;
     private double _y;
     private double _z;

@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Collections.Generic;
 using System.Drawing.Design;
 using System.Collections;
@@ -26,6 +26,7 @@ namespace MiviTro.Geometry
 	GuidAttribute("28CD0DC6-8A2B-47f4-AED2-85BABB09A199")]
 	public class gPoints : BaseObject, IEnumerable, MiviTro.Serialize.IVDSerialise, ICloneable, IvdObjectCollection, IvdObjectCollectionAddItem, MiviTro.Generics.IItemTypeCollection, IgPoints, IListAdd, ICompareHash
 	{
+	    public const string classname = "gPoints";
         private class CoordTypeComparer : IComparer<gPoint>
         {
             public enum CoordType
@@ -248,7 +249,7 @@ namespace MiviTro.Geometry
             }
 		}
 
-        public gPoints(gPoint[] items)
+        public gPoints(params gPoint[] items)
         {
             foreach (gPoint item in items)
             {

@@ -1,4 +1,4 @@
-namespace MiviTro.Geometry
+﻿namespace MiviTro.Geometry
 {
     using MiviTro.Generics;
     using System.Runtime.InteropServices;
@@ -13,6 +13,7 @@ namespace MiviTro.Geometry
     [ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(ILineSegments)), ComVisible(true), Guid("11315634-97BD-42e0-887F-FED5FFC97756")]
     public class linesegments : ILineSegments, IEnumerable
     {
+        public const string classname = "linesegments";
         private vdArray<linesegment> mItems = new vdArray<linesegment>();
 
         public linesegments()
@@ -371,7 +372,7 @@ namespace MiviTro.Geometry
     /// Two-point segment. mp1 and mp2 are held by reference and not copied.
     /// </summary>
     [ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(ILineSegment)), ComVisible(true), Guid("2C3D1C1E-009C-4f2b-8E0D-7DF05EB3342D")]
-    public class linesegment : BaseObject, ILineSegment, ISegment, IObjectToWorldMatrix
+    public class linesegment : MiviTro.Serialize.BaseObject, ILineSegment, ISegment, IObjectToWorldMatrix
     {
         public object customObj;
         public gPoint mp1;
@@ -459,6 +460,16 @@ namespace MiviTro.Geometry
             linesegment copy = new linesegment(new gPoint(this.mp1), new gPoint(this.mp2), this.customObj);
             copy.Transformby(mat);
             return copy;
+        }
+
+        public gPoint getStartPoint()
+        {
+            return StartPoint;
+        }
+
+        public gPoint getEndPoint()
+        {
+            return EndPoint;
         }
 
         public gPoint StartPoint

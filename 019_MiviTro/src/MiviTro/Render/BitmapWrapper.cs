@@ -380,10 +380,10 @@ internal class RenderMatrixProps : BaseObject
 			rp.World2Pixelmatrix.CopyFrom(rp.World2Viewmatrix);
 			rp.World2Pixelmatrix.Multiply(render.View2PixelMatrix);
 
-			rp.PixelToWorldMatrix.CopyFrom(rp.View2Worldmatrix);
-			rp.PixelToWorldMatrix.Multiply(render.Pixel2ViewMatrix);
 			rp.View2Worldmatrix.CopyFrom(rp.World2Viewmatrix);
 			rp.View2Worldmatrix.Invert();
+			rp.PixelToWorldMatrix.CopyFrom(render.Pixel2ViewMatrix);
+			rp.PixelToWorldMatrix.Multiply(rp.View2Worldmatrix);
 			rp.ViewDir.CopyFrom(rp.View2Worldmatrix.Zdir);
 		}
 		return rp;

@@ -576,7 +576,7 @@ namespace MiviTro.Render
 			base.EndDraw();
 		}
 
-		public override void PushClipPerigram(Matrix toView, gPoints perigram, GpcWrapper.ClippingOperation oper)
+		public override void PushClipPerigram(Matrix toView, gPoints perigram, MiviTro.Geometry.GpcWrapper.ClippingOperation oper)
 		{
 		}
 

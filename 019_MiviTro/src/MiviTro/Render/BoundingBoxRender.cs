@@ -83,7 +83,7 @@ namespace MiviTro.Render
                 return DisplayMode.BOUNDINGBOX;
             }
         }
-        public override void PushClipPerigram(Matrix toView, gPoints perigram, GpcWrapper.ClippingOperation oper)
+        public override void PushClipPerigram(Matrix toView, gPoints perigram, MiviTro.Geometry.GpcWrapper.ClippingOperation oper)
         {
         }
         public override void PopClipPerigram()

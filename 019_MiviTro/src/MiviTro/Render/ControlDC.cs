@@ -1,16 +1,12 @@
 using System;
 using System.Drawing;
-using MiviTro.Render.ExtendedDoubles;
 using System.Runtime.InteropServices;
 using System.Windows.Forms;
-using MiviTro.Internal;
 using System.Security.Permissions;
 
-using MiviTro.Render.OpenGL;
 using MiviTro.Serialize;
 
 #if (VDNET8 || VDNET8_WIN)
-using MiviTro.Render.FormsShaderPal;
 #endif
 
 using MiviTro.Geometry;

@@ -17,8 +17,9 @@ namespace MiviTro.Render
 	[ComVisible(true)]
 	[TypeConverter(typeof(MiviTro.Serialize.vdBaseObjectExpandableObjectConverter))]
 	[Editor(typeof(MiviTro.Generics.vdCollectionDialogEditorNOSorted), typeof(UITypeEditor))]
-	public class ElevatedGradientColors: BaseObject,IElevatedGradientColors
+	public class ElevatedGradientColors: BaseObject,IElevatedGradientColors, IElevatedColors
 	{
+	    public const string classname = "ElevatedGradientColors";
         /// <summary>
         /// Gets or sets whether the gradient will be calculated on the wire-edges of the extrusion
         /// </summary>

@@ -4,6 +4,7 @@ using MiviTro.Geometry;
 using MiviTro.Serialize;
 using System.Runtime.InteropServices;
 using System.Drawing.Drawing2D;
+using Matrix = MiviTro.Geometry.Matrix;
 using System.Security.Cryptography;
 using System.ComponentModel;
 using MiviTro.Professional.Constants;
@@ -13,7 +14,6 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.Actions;
 using System.Windows.Forms;
-using MiviTro.Professional.Delegates;
 
 namespace MiviTro.Render
 {
@@ -265,7 +265,7 @@ namespace MiviTro.Render
         IElevatedColors Colors { get; }
 		void MatchColor(IPolyface with);
 		PolyFaceFlags Flag { get; set; }
-		MiviTro.Professional.vdFigures.vdGdiPenStyle GetPenStyleAtIndex(int index, vdRender render);
+		vdGdiPenStyle GetPenStyleAtIndex(int index, vdRender render);
 #pragma warning restore CS0108
 	}
 

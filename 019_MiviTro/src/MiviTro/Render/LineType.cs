@@ -10,6 +10,7 @@ namespace MiviTro.Render
 	/// </summary>
 	public class LineType: BaseObject, MiviTro.Serialize.IVDSerialise, ILineType
     {
+	    public const string classname = "LineType";
 		#region Internal Fields
 		/// <summary>
 		/// Indicates that we are drawing a LineType and we dont want to check again for Solid

@@ -4,7 +4,6 @@ using System.ComponentModel;
 using System.Drawing.Design;
 using MiviTro.Geometry;
 using MiviTro.Serialize;
-using Activator = MiviTro.Serialize.Activator;
 
 namespace MiviTro.Render
 {
@@ -21,6 +20,7 @@ namespace MiviTro.Render
     [ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(MiviTro.Render.ILineTypeSegment)), GuidAttribute("B7FE0B31-BF5B-41e4-AD7B-998720638E5E"), ComVisible(true)]
     public sealed class LineTypeSegment : BaseObject, MiviTro.Serialize.IVDSerialise, MiviTro.Serialize.IFromString, ICloneable, MiviTro.Render.ILineTypeSegment
 	{
+        public const string classname = "LineTypeSegment";
 		#region Public Enums
 		/// <summary>
 		/// The LineTypeSegment types.

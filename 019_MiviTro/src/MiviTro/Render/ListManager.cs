@@ -1,7 +1,6 @@
 using System;
 
 using  MiviTro.Render;
-using MiviTro.Render.OpenGL;
 using MiviTro.Generics;
 using static MiviTro.Render.vdgl;
 using static MiviTro.Render.vdglTypes;
@@ -24,7 +23,7 @@ namespace MiviTro.Render
 
         public void Clear()
         {
-            foreach (var item in mLists)
+            foreach (vdArray<IBufferWrapper> item in mLists)
             {
                 ClearList(item);
             }
@@ -33,7 +32,7 @@ namespace MiviTro.Render
 
         private void ClearList(vdArray<IBufferWrapper> item)
         {
-            foreach (var buffer in item)
+            foreach (IBufferWrapper buffer in item)
             {
                 // The buffer memory is freed and any graphics-card buffer object is deleted, with
                 // bufid reset so it is not deleted twice.
@@ -272,7 +271,7 @@ namespace MiviTro.Render
             // An invalid id returns false and nothing is drawn.
             if (listid == 0 || listid > this.mLists.Count) return false;
             var list = mLists[(int)listid - 1];
-            foreach (var buffer in list)
+            foreach (IBufferWrapper buffer in list)
             {
                 CallDrawBuffer(buffer, render);
             }

@@ -6,7 +6,6 @@ using System.Runtime.InteropServices;
 using MiviTro.Generics;
 using MiviTro.Geometry;
 using MiviTro.DrawElements;
-using MiviTro.Render.Hardware.OpenGL;
 
 namespace MiviTro.Render
 {
@@ -338,9 +337,9 @@ namespace MiviTro.Render
 				// hole of an 'O' are cut out. Each resulting contour is drawn as its own element.
 				if ((ef &(int)vdglTypes.FLAG_ELEMENT.TEXT_BOUND_FILL)!=0)
 				{
-					vdArray<GpcWrapper.ClippingOperation> ops=new vdArray<GpcWrapper.ClippingOperation >();	
+					vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation> ops=new vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation >();	
 					for(int i=0;i<glyphlines.Count;i++)
-						ops.AddItem(GpcWrapper.ClippingOperation.XOr);
+						ops.AddItem(MiviTro.Geometry.GpcWrapper.ClippingOperation.XOr);
 					vdArray<gPoints>outlinePoly=PolygonClipper.getCountours(PolygonClipper.getCountoursPolygonObject(glyphlines,ops),glyphlines);
 					if (outlinePoly!=null)
 					{
@@ -514,7 +513,7 @@ namespace MiviTro.Render
 					vert_adv_y=0;
 
 					gPath.AddString( shape.ToString(), style.FontFamily ,(textstyle.Bold==true)? 1:0, style.EmHeight, new Point(0,0), new StringFormat() );			
-					gPath.Flatten(new Matrix(),style.EmHeight/(float)flatness);
+					gPath.Flatten(new System.Drawing.Drawing2D.Matrix(),style.EmHeight/(float)flatness);
 					
 					PathData pd=gPath.PathData;
 					if (pd.Points.Length!=0)

@@ -10,12 +10,9 @@ namespace MiviTro.Render
     using MiviTro.Professional.vdCollections;
     using MiviTro.Professional.vdObjects;
     using MiviTro.Professional.vdFigures;
-    using MiviTro.Professional.Tessellation;
     using MiviTro.WinMessages;
     using MiviTro.Professional.vdPrimaries;
-    using MiviTro.Professional.GraphicsObjects;
     using MiviTro.Professional.Components;
-    using MiviTro.Private;
 
     [System.Runtime.InteropServices.ComVisible(false)]
     public abstract class WrapperRender : vdRender

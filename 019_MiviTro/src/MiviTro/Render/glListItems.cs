@@ -4,7 +4,6 @@ using System.Windows.Forms;
 
 using MiviTro.Geometry;
 using MiviTro.Professional.vdObjects;
-using MiviTro.Render.OpenGL;
 
 namespace MiviTro.Render
 {

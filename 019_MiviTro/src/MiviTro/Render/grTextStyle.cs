@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.IO;
 using System.ComponentModel;
 using System.Drawing; //FontFamily
@@ -1356,7 +1356,7 @@ namespace MiviTro.Render
         /// <param name="str"></param>
         /// <param name="extra"></param>
         /// <returns></returns>
-        public MiviTro.Geometry.Box GetBaseTextBox(string str, grTextStyleExtra extra)
+        public MiviTro.Geometry.Box GetBaseTextBox(string str, grTextStyleExtra extra = null)
         {
             grTextStyleExtra ex = extra;
             if (ex == null) ex = this.Extra;
@@ -1728,6 +1728,21 @@ namespace MiviTro.Render
         /// <summary>
         /// Justification flags
         /// </summary>
+        /// <summary>The font name (as in the registry, upper case) of the TrueType file; "" when it is not listed.</summary>
+        public static string GetTTFFontName(string TTFFileName, System.Collections.Generic.Dictionary<string, string> TTFdict)
+        {
+            if (TTFdict == null) TTFdict = grTextStyle.GetTTFFileNames();
+            if (string.IsNullOrEmpty(TTFFileName))
+                return "";
+            string file = System.IO.Path.GetFileName(TTFFileName.Trim());
+            foreach (System.Collections.Generic.KeyValuePair<string, string> kvp in TTFdict)
+            {
+                if (string.Compare(System.IO.Path.GetFileName(kvp.Value), file, StringComparison.OrdinalIgnoreCase) == 0)
+                    return kvp.Key;
+            }
+            return "";
+        }
+
         public enum textjustflag
         {
             /// <summary>

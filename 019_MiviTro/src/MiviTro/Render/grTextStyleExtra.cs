@@ -18,6 +18,7 @@ namespace MiviTro.Render
 	[ComDefaultInterfaceAttribute(typeof(IgrTextStyleExtra))]
 	public sealed class grTextStyleExtra : MiviTro.Serialize.BaseObject , MiviTro.Serialize.IVDSerialise,IgrTextStyleExtra
 	{
+	    public const string classname = "grTextStyleExtra";
 		#region GrTextStyle private fields
 		/// <summary>
 		/// Any combination of TextLineFlags bits; IsUnderLine, IsOverLine and IsStrikeOut each read

@@ -3,7 +3,6 @@ using System.Drawing.Drawing2D;
 using System.Drawing;
 using System.Drawing.Imaging;
 using MiviTro.Serialize;
-using MiviTro.Professional.Vector.Primitives;
 using MiviTro.Geometry;
 
 
@@ -14,6 +13,7 @@ namespace MiviTro.Render
     /// </summary>
     public struct vdGdiPenStyleMaterialExtra : IFromString
     {
+        public const string classname = "vdGdiPenStyleMaterialExtra";
         public const byte Default_Transparency = 255;
         public const double Default_Transmit = 1.0;
         public const double Default_Ambient = 0.2;

@@ -1,4 +1,4 @@
-namespace MiviTro.Render
+﻿namespace MiviTro.Render
 {
     #region
     using Professional.Utilities;
@@ -22,6 +22,7 @@ namespace MiviTro.Render
     [TypeConverter(typeof(vdBaseObjectExpandableObjectConverter))]
     public class vdRenderGlobalProperties : BaseObject, IVDSerialise, IvdRenderGlobalProperties
     {
+        public const string classname = "vdRenderGlobalProperties";
 
         #region
         /// <summary>
@@ -2432,6 +2433,10 @@ namespace MiviTro.Render
             /// done around the view center
             /// </summary>
             AroundViewCenter = 0x1,
+            /// <summary>
+            /// the rotation is done around the 3D point picked under the mouse (or the nearest one)
+            /// </summary>
+            RelativeToPickedPoint = 0x2,
             /// <summary>
             /// Same as Auto
             /// </summary>

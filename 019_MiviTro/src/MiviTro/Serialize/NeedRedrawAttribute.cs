@@ -15,6 +15,18 @@ namespace MiviTro.Serialize
         {
         }
 
+        public NeedRedrawAttribute(bool needRedraw)
+        {
+            mNeedRedraw = needRedraw;
+        }
+
+        bool mNeedRedraw = true;
+        /// <summary>True when a change of the property needs the drawing to be redrawn.</summary>
+        public bool NeedRedraw
+        {
+            get { return mNeedRedraw; }
+        }
+
         #endregion
     }
 }

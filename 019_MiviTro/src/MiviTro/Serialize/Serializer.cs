@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.IO;
 using System.IO.Compression;
 using System.Collections.Generic;
@@ -119,6 +119,8 @@ namespace MiviTro.Serialize
         Dictionary<ulong,object> mHandleTable = new Dictionary<ulong, object>();
 
         Stream mStream;
+        // The stream under a compressing stream (SharpZipLib's GZipOutputStream does not expose it).
+        Stream mBaseStream;
         /// <summary>
         /// Constructor
         /// </summary>
@@ -132,6 +134,7 @@ namespace MiviTro.Serialize
             if (CompressionMethod != 0)
             {
                 Stream stream_new = null;
+                mBaseStream = mStream;
                 if(CompressionMethod == 2)
                     stream_new = new GZipOutputStream(mStream);
                 else                
@@ -151,7 +154,7 @@ namespace MiviTro.Serialize
             }
             else if (mStream is GZipOutputStream)
             {
-                memstream = (mStream as GZipOutputStream).BaseStream as MemoryStream;
+                memstream = mBaseStream as MemoryStream;
                 Close();
             }
             else if (mStream is GZipStream)
@@ -206,6 +209,16 @@ namespace MiviTro.Serialize
         /// <summary>
         /// Writes the End of the document
         /// </summary>
+        /// <summary>Begins a stream that carries no type table.</summary>
+        public void WriteBegin()
+        {
+            WriteBegin(null);
+        }
+        /// <summary>Writes an object with no field name (a top-level record).</summary>
+        public void Serialize(object value)
+        {
+            Serialize(value, null);
+        }
         public virtual void WriteEnd()
         {
         }

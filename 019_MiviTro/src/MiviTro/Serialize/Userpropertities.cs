@@ -5,6 +5,7 @@ namespace MiviTro.Serialize
 {
     public class UserProperty : IVDSerialise
     {
+        public const string classname = "UserProperty";
         string _name;
         string _value;
         public UserProperty()
@@ -65,6 +66,7 @@ namespace MiviTro.Serialize
 
     public class UserProperties : IVDSerialise
     {
+        public const string classname = "UserProperties";
         Dictionary<string, UserProperty> mitems = new Dictionary<string, UserProperty>();
         string pathname;
         public UserProperties()

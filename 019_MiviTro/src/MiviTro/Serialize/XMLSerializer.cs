@@ -9,6 +9,14 @@ namespace MiviTro.Serialize
         /// Constructor
         /// </summary>
         /// <param name="filename">The FileName to write to</param>
+        /// <summary>
+        /// Writes an uncompressed XML file.
+        /// </summary>
+        public XMLSerializer(string filename)
+            : this(filename, 0)
+        {
+        }
+
         public XMLSerializer(string filename, int CompressionMethod)
             : base(filename, CompressionMethod)
         {

@@ -6,7 +6,6 @@ using MiviTro.Render;
 using MiviTro.Generics;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.Utilities;
-using MiviTro.Advanced.Render;
 
 namespace MiviTro.SolidModel
 {

@@ -204,11 +204,11 @@ namespace MiviTro.SolidModel
                 m.Transform(pts);
             }
 
-            vdArray<GpcWrapper.ClippingOperation> ops = new vdArray<GpcWrapper.ClippingOperation>();
+            vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation> ops = new vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation>();
 
             foreach(gPoints pts in cp2)
             {
-                ops.AddItem(GpcWrapper.ClippingOperation.XOr);
+                ops.AddItem(MiviTro.Geometry.GpcWrapper.ClippingOperation.XOr);
             }
 
             object pp = PolygonClipper.getCountoursPolygonObject(cp2, ops);
@@ -299,7 +299,7 @@ namespace MiviTro.SolidModel
                     m.Transform(pts);
                 }
 
-                vdArray<GpcWrapper.ClippingOperation> ops = new vdArray<GpcWrapper.ClippingOperation>();           
+                vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation> ops = new vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation>();           
 
 
                 foreach (gPoints pts in cp2)
@@ -311,10 +311,10 @@ namespace MiviTro.SolidModel
 
                 foreach(gPoints pts in cp2)
                 {
-                    ops.AddItem(GpcWrapper.ClippingOperation.XOr);
+                    ops.AddItem(MiviTro.Geometry.GpcWrapper.ClippingOperation.XOr);
                 }
 
-                GpcWrapper.ClippingPolyFace cp = PolygonClipper.getCountoursPolyface(cp2, ops);
+                MiviTro.Geometry.GpcWrapper.ClippingPolyFace cp = PolygonClipper.getCountoursPolyface(cp2, ops);
 
                 if (cp != null)
                 {

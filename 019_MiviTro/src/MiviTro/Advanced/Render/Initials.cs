@@ -1,11 +1,9 @@
 using System;
 using MiviTro.Geometry;
-using MiviTro.Professional.Vector ;
 using MiviTro.Render ;
 using MiviTro.Professional.Constants;
 using Assembly = System.Reflection.Assembly;
 using System.Reflection;
-using MiviTro.Professional.ExceptionHandling;
 namespace MiviTro.Advanced.Render
 {
     static class Initials

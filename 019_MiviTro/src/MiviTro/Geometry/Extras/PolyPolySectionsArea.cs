@@ -216,10 +216,10 @@ namespace MiviTro.Geometry.Extras
             p.AddItem(bbpoints);
             v.AddItem(MiviTro.Geometry.GpcWrapper.ClippingOperation.Difference); 
             v.AddItem(MiviTro.Geometry.GpcWrapper.ClippingOperation.Difference);
-            Object polyobject = MiviTro.Geometry.Extras.PolygonClipper.getCountoursPolygonObject(p, v);
+            Object polyobject = MiviTro.Geometry.PolygonClipper.getCountoursPolygonObject(p, v);
             if (polyobject == null)
                 return null;
-            MiviTro.Generics.vdArray<gPoints> t = MiviTro.Geometry.Extras.PolygonClipper.getCountours(polyobject, p);
+            MiviTro.Generics.vdArray<gPoints> t = MiviTro.Geometry.PolygonClipper.getCountours(polyobject, p);
             if (t != null)
             {
                 foreach (gPoints pp in t)

@@ -13,7 +13,6 @@ using MiviTro.Render;
 using MiviTro.Professional.Constants;
 using System.Windows.Forms;
 using System.Collections.Generic;
-using MiviTro.Professional.vDialogs;
 
 namespace MiviTro.Professional.ActionUtilities
 {

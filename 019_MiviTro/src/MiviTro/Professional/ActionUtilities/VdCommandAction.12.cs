@@ -6,35 +6,23 @@ namespace MiviTro.Professional.ActionUtilities
 	using System.Drawing;
 	using MiviTro.Actions;
 	using System.Windows.Forms;
-	using MiviTro.Professional.ActionCollectionEvents;
 	using MiviTro.Professional.ActionUtilities;
 
 	using MiviTro.Professional.Actions;
 	using MiviTro.Professional.CommandActions;
-	using MiviTro.Professional.ComponentModel;
 	using MiviTro.Professional.Constants;
-	using MiviTro.Professional.MacroManager;
 	using MiviTro.Professional.vdCollections;
-	using MiviTro.Professional.vdColorUtilities;
-	using MiviTro.Professional.vdDataMember;
-	using MiviTro.Professional.vdDatabaseAdapter;
-	using MiviTro.Professional.vdDialogs;
 	using MiviTro.Professional.vdFigures;
 	using MiviTro.Professional.vdObjects;
 	using MiviTro.Professional.vdPrimaries;
-	using MiviTro.Areas.Hatch;
-	using MiviTro.Algorithms;
-	using MiviTro.Region;
 	using MiviTro.Geometry;
 	using MiviTro.Serialize;
-	using MiviTro.Raster;
 	using MiviTro.Render;
-	using MiviTro.Render.ModelView;
 	using System.Windows.Forms.Design;
 	using MiviTro.Generics;
 
     /// <include file='MiviTro.Professional.ActionUtilities.csdoc.xml' path='MiviTro.Professional.ActionUtilities/vdCommandAction/class[@name="vdCommandAction"]/*' />
-	public sealed partial class vdCommandAction : BaseObject, IvdCommandAction
+	public sealed partial class vdCommandAction : MiviTro.Serialize.BaseObject, IvdCommandAction
 	{
 		#region Polyline Commands
 
@@ -54,7 +42,7 @@ namespace MiviTro.Professional.ActionUtilities
 			bool exitFromLoop = false;
 			// When a fill or a translucent pen is active, the per-step redraws below are skipped.
 			// The final draw after the loop still runs for any polyline with more than one vertex.
-			bool opaque = Document.ActiveHatchProperties.FillMode != FillType.None || Document.ActivePenColor.AlphaBlending != 255;
+			bool opaque = Document.ActiveHatchProperties.FillMode != VdConstFill.VdFillModeNone || Document.ActivePenColor.AlphaBlending != 255;
 			//prompt for start point on active layout
 			gPoint firstpt;
 			Prompt("Specify Start Point:");
@@ -461,7 +449,7 @@ namespace MiviTro.Professional.ActionUtilities
 																// radians.
 																double m1 = rad - rad * Math.Cos(ang / 2);
 																double m = 2 * m1 / vert2.Bulge;
-																double alpha = Globals.GetAngle(prev, vert2);
+																double alpha = MiviTro.Geometry.Globals.GetAngle(prev, vert2);
 
 																// The end lies m units from the previous vertex
 																// along the picked direction. It overwrites the
@@ -656,7 +644,7 @@ namespace MiviTro.Professional.ActionUtilities
 					return false;
 
 			// SFlagNULL means a plain polyline, so the call is forwarded to the polyline command.
-			if (flag == VdConstSplineFlag.SFlagNULL)
+			if (flag == VdConstSplineFlag.SFlagSTANDARD)
 				return CmdPolyLine(ParamList);
 
 			bool closed = false;

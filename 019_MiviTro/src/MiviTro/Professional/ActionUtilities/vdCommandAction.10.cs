@@ -1,6 +1,3 @@
-#if SELECTCORE
-using Color = MiviTro.Render.vdColor;
-using COLORREF = System.Int32;
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -8,9 +5,7 @@ using System.Drawing.Design;
 using System.Globalization;
 using System.Runtime.InteropServices;
 using MiviTro.Actions;
-using MiviTro.Errors;
 using MiviTro.Geometry;
-using MiviTro.Professional.ActionCollection;
 using MiviTro.Professional.ActionUtilities;
 using MiviTro.Professional.CommandActions;
 using MiviTro.Professional.Components;
@@ -19,11 +14,9 @@ using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdFigures;
-using MiviTro.Professional.XData;
 using MiviTro.Render;
 using MiviTro.Serialize;
 using MessageBox = System.Windows.Forms.MessageBox;
-using Xml = MiviTro.Serialize.Xml;
 
 namespace MiviTro.Professional.ActionUtilities
 {
@@ -1082,4 +1075,3 @@ namespace MiviTro.Professional.ActionUtilities
         #endregion
     }
 }
-#endif

@@ -231,7 +231,7 @@ namespace MiviTro.Professional.ActionUtilities
                 NewFace.SetUnRegisterDocument(Document);
                 NewFace.InitializeProperties();
                 NewFace.setDocumentDefaults();
-                foreach (var vx in polyFaces.vertices)
+                foreach (Vertex vx in polyFaces.vertices)
                     NewFace.VertexList.Add(vx.VertexPoint);
                 NewFace.FaceList.AddRange(polyFaces.facelist);
                 // ClearVerticies runs after the faces are copied. It is assumed to tidy the vertex

@@ -6,13 +6,10 @@ using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdCommandLine;
-using MiviTro.Professional.ConstantEnumerations;
-using MiviTro.Professional.GeometryUtilities;
 using MiviTro.Serialize;
 using MiviTro.Geometry;
 using MiviTro.Professional.Utilities;
 using MiviTro.Professional.Actions;
-using MiviTro.Professional.ThreeDObjects.Modeler;
 using MiviTro.Actions;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.CommandActions;
@@ -571,7 +568,7 @@ namespace MiviTro.Professional.ActionUtilities
                     {
                         //its a polyline or a arc
                         //find in which segment the point belongs
-                        int index = pline.SegmentIndexFromPoint(lastpoint);
+                        int index = pline.SegmentIndexFromPoint(lastpoint, Globals.DefaultPointEquality);
                         gPoints pts = pline.GetSamplePoints();
                         // The picked segment runs from pts[index] to pts[index + 1]; moving to the
                         // nearer end makes index the vertex closest to the click, which is the

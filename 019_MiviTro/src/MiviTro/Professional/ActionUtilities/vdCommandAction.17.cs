@@ -9,12 +9,7 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Serialize;
 using MiviTro.Actions;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.ExceptionHandler;
-using MiviTro.Professional.DataBaseClasses;
 using MiviTro.Render;
-using MiviTro.Professional.ResourceResolver;
-using MiviTro.Professional.Spatial;
-using MiviTro.Professional.DatabaseConnection;
 using MiviTro.Professional.ActionUtility;
 using MiviTro.Professional.Dialogs;
 using System.Windows.Forms;
@@ -552,7 +547,7 @@ namespace MiviTro.Professional.ActionUtilities
 
                                 // On this path, the result of the boolean combine becomes the
                                 // command's return value.
-                                retvalue = CmdCombinePolyfaces(PF, actPolyface, op, Thickness: true, _invalidate: false);
+                                retvalue = CmdCombinePolyfaces(PF, actPolyface, op, DeleteSourceObjs: true, MoveResultObj: false);
                             }
                         }
                         else

@@ -152,7 +152,7 @@ namespace MiviTro.Professional.ActionUtilities
                             // CurveResolution may arrive as any object; it is parsed through its
                             // string form, and values below 4 are raised to 4 so that the path and
                             // the section keep enough sample points.
-                            int.TryParse(CurveResolution.ToString(), System.Globalization.NumberStyles.Any, Serialize.Activator.GetNumberFormat(), out crvres);
+                            int.TryParse(CurveResolution.ToString(), System.Globalization.NumberStyles.Any, MiviTro.Serialize.Activator.GetNumberFormat(), out crvres);
                             if (crvres < 4)
                                 crvres = 4;
                             vdPolyface np = new vdPolyface(Document);
@@ -372,7 +372,7 @@ namespace MiviTro.Professional.ActionUtilities
             if (outpolyline != null && outpolyline.Count > 0)
             {
                 vdPolyline poly = new vdPolyline(doc);
-                poly.PenColor.ColorIndex = (int)VdConstColor.dxfcolorBYBLOCK;
+                poly.PenColor.ByBlock = true;
                 poly.LineWeight = VdConstLineWeight.LW_158;
                 poly.VertexList = new Vertexes(outpolyline);
                 doc.Model.Entities.AddItem(poly);
@@ -423,7 +423,7 @@ namespace MiviTro.Professional.ActionUtilities
             if (outpolyline != null && outpolyline.Count > 0)
             {
                 vdPolyline poly = new vdPolyline(doc);
-                poly.PenColor.ColorIndex = (int)VdConstColor.dxfcolorBYBLOCK;
+                poly.PenColor.ByBlock = true;
                 poly.LineWeight = VdConstLineWeight.LW_158;
                 poly.VertexList = new Vertexes(outpolyline);
                 doc.Model.Entities.AddItem(poly);

@@ -3,18 +3,14 @@ using MiviTro.Actions;
 using MiviTro.Render;
 using MiviTro.Serialize;
 using MiviTro.Professional.vdFigures;
-using MiviTro.Professional.vdFigures.Block;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.Utilities;
 
-using MiviTro.Professional.vdPdf;
 using System.Net.Http;
 using System.Security;
-using MiviTro.Professional.Dgn;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdObjects;
-using static MiviTro.Professional.Utilities.cStringUtilities;
 
 namespace MiviTro.Professional.ActionUtilities {
   /// <summary>

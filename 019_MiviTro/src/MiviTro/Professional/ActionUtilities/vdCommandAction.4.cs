@@ -30,7 +30,7 @@ namespace MiviTro.Professional.ActionUtilities
                     return false;
                 }
             }
-            if (vdCommandAction.IsObjectUser(ParamList))
+            if (IsObjectUser(ParamList))
             {
                 gPoint testPt, prevPt;
                 // gPs holds every accepted point and gPE the segments built from them, so "Undo"
@@ -216,7 +216,7 @@ namespace MiviTro.Professional.ActionUtilities
             // Mid treats the second point as a point on the arc; End treats it as the arc's end
             // point, which swaps the order of the last two points below.
             ActionArc3P.ArcPointType arcType = ActionArc3P.ArcPointType.Mid;
-            if (vdCommandAction.IsObjectUser(CenterPoint))
+            if (IsObjectUser(CenterPoint))
             {
                 this.Prompt("Center Point or [3p,E3p]:");
                 // Accepting these strings lets the point prompt return the option word instead of
@@ -257,7 +257,7 @@ namespace MiviTro.Professional.ActionUtilities
             }
             if (option == 0)
             {
-                if (vdCommandAction.IsObjectUser(Radius))
+                if (IsObjectUser(Radius))
                 {
                     this.Prompt("Radius:");
                     object r=this.Document.ActionUtility.getUserDist(Center);
@@ -266,7 +266,7 @@ namespace MiviTro.Professional.ActionUtilities
                     dRadius = (double)r;
                 }
                 else dRadius = (double)Radius;
-                if (vdCommandAction.IsObjectUser(StartAngle))
+                if (IsObjectUser(StartAngle))
                 {
                     this.Prompt("StartAngle:");
                     object r = this.Document.ActionUtility.getUserAngle(Center);
@@ -275,7 +275,7 @@ namespace MiviTro.Professional.ActionUtilities
                     dSt = (double)r;
                 }
                 else dSt = (double) StartAngle;
-                if (vdCommandAction.IsObjectUser(EndAngle))
+                if (IsObjectUser(EndAngle))
                 {
                     this.Prompt("EndAngle:");
                     // The end angle is picked with a rubber-band arc from the known center, radius
@@ -295,7 +295,7 @@ namespace MiviTro.Professional.ActionUtilities
                 
                 gPoint test1P;
                 gPoint test2P;
-                if (vdCommandAction.IsObjectUser(Radius))
+                if (IsObjectUser(Radius))
                 {
                     
                     this.Prompt("First Point:");
@@ -308,7 +308,7 @@ namespace MiviTro.Professional.ActionUtilities
                     test1P = Radius as gPoint;
                     if (test1P == (gPoint)null) goto BadReturn;
                 }
-                if (vdCommandAction.IsObjectUser(StartAngle))
+                if (IsObjectUser(StartAngle))
                 {
                     this.Prompt("Second Point:");
                     // The second point is picked relative to the first, which serves as the
@@ -322,7 +322,7 @@ namespace MiviTro.Professional.ActionUtilities
                     test2P = StartAngle as gPoint;
                     if (test2P == (gPoint)null) goto BadReturn;
                 }
-                if (vdCommandAction.IsObjectUser(EndAngle))
+                if (IsObjectUser(EndAngle))
                 {
                     this.Prompt("Third Point:");
                     ActionArc3P actionA3P = new ActionArc3P(test1P, test2P, Document.ActiveLayOut, arcType);
@@ -446,7 +446,7 @@ namespace MiviTro.Professional.ActionUtilities
             // CmdSelect leaves its result in this named selection, which is fetched here.
             vdSelection mSS = Document.Selections.Add("VDRAW_PREVIOUS_SELSET");
 
-            if (vdCommandAction.IsObjectUser(BasePoint))
+            if (IsObjectUser(BasePoint))
             {
                 this.Prompt("Base Point:");
                 st = this.Document.ActionUtility.getUserPoint(out basePt);
@@ -460,9 +460,9 @@ namespace MiviTro.Professional.ActionUtilities
                 if (basePt == (gPoint)null)
                     goto BadReturn;
             }
-            if (vdCommandAction.IsObjectUser(RefAngle))
+            if (IsObjectUser(RefAngle))
             {
-                if (!vdCommandAction.IsObjectUser(Rotation))
+                if (!IsObjectUser(Rotation))
                 {
                     this.Prompt("Reference Angle:");
                     object r = this.Document.ActionUtility.getUserAngle();
@@ -484,10 +484,10 @@ namespace MiviTro.Professional.ActionUtilities
             do
             {
                 Angle = 0.0;
-                if (vdCommandAction.IsObjectUser(Rotation))
+                if (IsObjectUser(Rotation))
                 {
                     ActionGetTranfromSelection actrot = new ActionGetTranfromSelection(basePt, Document.ActiveLayOut, mSS, ActionTransformParameter.RotationRef, dAngle);
-                    if (vdCommandAction.IsObjectUser(RefAngle))
+                    if (IsObjectUser(RefAngle))
                     {
                         this.Prompt("Rotation angle or [Reference] angle:");
                         actrot.SetAcceptedStringValues(new string[] { "Reference;R;r" },null);
@@ -659,7 +659,7 @@ namespace MiviTro.Professional.ActionUtilities
             StatusCode st;
             vdSelection mSS = Document.Selections.Add("VDRAW_PREVIOUS_SELSET");
 
-            if (vdCommandAction.IsObjectUser(FromPoint))
+            if (IsObjectUser(FromPoint))
             {
                 this.Prompt("From Point:");
                 st = this.Document.ActionUtility.getUserPoint(out basePt);
@@ -681,7 +681,7 @@ namespace MiviTro.Professional.ActionUtilities
                 // of one group end up in the same new group.
                 Dictionary<String, string> mGroupMaping = new Dictionary<String, string>();//<old, new>
                 destPt = null;
-                if (vdCommandAction.IsObjectUser(ToPoint))
+                if (IsObjectUser(ToPoint))
                 {
                     this.Prompt("To Point:");
                     ActionGetTranfromSelection actTrasn = new ActionGetTranfromSelection(basePt, Document.ActiveLayOut, mSS, ActionTransformParameter.Translation);

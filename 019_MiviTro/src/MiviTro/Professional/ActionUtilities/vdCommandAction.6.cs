@@ -10,7 +10,6 @@ using MiviTro.Generics;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Actions;
 using MiviTro.Professional.CommandActions;
-using MiviTro.Professional.vdDimensionUtilities;
 using MiviTro.Professional.vdObjects;
 
 namespace MiviTro.Professional.ActionUtilities

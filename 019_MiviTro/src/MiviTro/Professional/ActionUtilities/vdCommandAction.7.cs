@@ -4,12 +4,10 @@ namespace MiviTro.Professional.ActionUtilities
 	using System.Collections.Generic;
 	using System.Runtime.InteropServices;
 	using MiviTro.Actions;
-	using MiviTro.Developer;
 	using MiviTro.Geometry;
 	using MiviTro.Professional.CommandActions;
 	using MiviTro.Professional.Constants;
 	using MiviTro.Professional.Dialogs;
-	using MiviTro.Professional.Memento;
 	using MiviTro.Professional.vdCollections;
 	using MiviTro.Professional.vdFigures;
 	using MiviTro.Professional.vdObjects;

@@ -11,12 +11,11 @@ namespace MiviTro.Professional.ActionUtilities
     using MiviTro.Professional.Constants;
     using MiviTro.Professional.vdCollections;
     using MiviTro.Professional.vdFigures;
-    using MiviTro.Professional.vdLayOuts;
     using MiviTro.Professional.vdObjects;
     using MiviTro.Professional.vdPrimaries;
     using MiviTro.Geometry;
 
-    public sealed partial class vdCommandAction : BaseObject, IvdCommandAction
+    public sealed partial class vdCommandAction : MiviTro.Serialize.BaseObject, IvdCommandAction
     {
         /// <summary>
         /// Adds one dimension of the given Type and returns true only when it was added to the
@@ -210,7 +209,7 @@ namespace MiviTro.Professional.ActionUtilities
                             vdPolyline polyline = figure as vdPolyline;
                             // Spline-fitted polylines are refused. Only a true arc segment under
                             // the pick point can give an angular dimension.
-                            if ((polyline.SPlineFlag != vdPline.SplineFlagEnum.Nothing) || !(objArray[1] is gPoint))
+                            if ((polyline.SPlineFlag != VdConstSplineFlag.SFlagSTANDARD) || !(objArray[1] is gPoint))
                             {
                                 break;
                             }
@@ -357,7 +356,7 @@ namespace MiviTro.Professional.ActionUtilities
                     }
                     else
                     {
-                        if ((Type != VdConstDimType.dim_Aligned) && (Type != VdConstDimType.dim_Horizontal))
+                        if ((Type != VdConstDimType.dim_Aligned) && (Type != VdConstDimType.dim_Rotated))
                         {
                             break;
                         }
@@ -558,7 +557,7 @@ namespace MiviTro.Professional.ActionUtilities
                         entity.ReferenceObj = figure;
                     }
                 }
-                else if (((Type == VdConstDimType.dim_Aligned) || (Type == VdConstDimType.dim_Horizontal)) && (figure is vdLine))
+                else if (((Type == VdConstDimType.dim_Aligned) || (Type == VdConstDimType.dim_Rotated)) && (figure is vdLine))
                 {
                     if (flag3)
                     {

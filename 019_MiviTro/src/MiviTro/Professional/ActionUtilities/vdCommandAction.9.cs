@@ -13,7 +13,6 @@ using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.ActionUtilities;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.Control;
-using MiviTro.Professional.ActionUtilities.NoPromptForms;
 using System.Security.Permissions;
 
 namespace MiviTro.Professional.ActionUtilities
@@ -270,7 +269,7 @@ namespace MiviTro.Professional.ActionUtilities
 			// overwritten with the view from before the rotation, so a zoom-previous step returns
 			// to the earlier viewpoint.
 			if (Document.ActiveZoomHistoryStack.Count > 0)
-				(Document.ActiveZoomHistoryStack.Peek() as vdZoomHistory).World2ViewMatrix = beforeMat;
+				(Document.ActiveZoomHistoryStack.Peek() as zoomHistory).World2ViewMatrix = beforeMat;
 			Document.ActiveRender.Invalidate();
 			if (Document != null)
 				Document.RaiseActionEnd("View3D");
@@ -539,7 +538,7 @@ namespace MiviTro.Professional.ActionUtilities
 				else if (fig is vdPolyline)
 				{
 					vdPolyline poly = fig as vdPolyline;
-					if (poly.SPlineFlag == SplineType.None)
+					if (poly.SPlineFlag == VdConstSplineFlag.SFlagSTANDARD)
 					{
 						origin = poly.getOsnapNearest(Document.User2WorldMatrix.Transform(userPoint), OsnapMode.NEA);
 						// Picks the polyline segment under the snapped point and aligns to it like

@@ -19,7 +19,7 @@ namespace MiviTro.Professional.ActionUtilities
     //Every specific action can be custom made by the user.
     //</summary>
     [ComVisibleAttribute(true), ClassInterfaceAttribute(ClassInterfaceType.None), ComDefaultInterface(typeof(IvdCommandAction)), GuidAttribute("397C51AE-49B3-415F-9231-6D7CF6544A94")]
-    public sealed partial class vdCommandAction : BaseObject, IvdCommandAction
+    public sealed partial class vdCommandAction : MiviTro.Serialize.BaseObject, IvdCommandAction
     {
         vdDocument Document;
 

@@ -10,7 +10,6 @@ using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.vdPalettes;
 using MiviTro.Professional.Constants;
 
 #endregion

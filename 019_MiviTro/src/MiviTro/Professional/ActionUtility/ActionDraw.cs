@@ -7,7 +7,6 @@ using MiviTro.Render;
 using MiviTro.Professional.vdCollections;
 using System.Windows;
 using MiviTro.Actions;
-using MiviTro.Professional.Model;
 
 namespace MiviTro.Professional.ActionUtility
 {

@@ -7,7 +7,6 @@ using MiviTro.Geometry;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.Actions;
 using MiviTro.Professional.vdFigures;
-using MiviTro.Professional.vdConstants;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.Dialogs;
 using MiviTro.Actions;

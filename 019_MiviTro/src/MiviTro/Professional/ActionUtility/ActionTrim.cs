@@ -14,10 +14,7 @@ using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.vdPalettes;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.ComponentModel;
-using MiviTro.Professional.SpecialStyle;
 
 #endregion
 

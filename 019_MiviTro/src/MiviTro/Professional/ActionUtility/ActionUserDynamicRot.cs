@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Windows.Forms;
 using System.Drawing;
 using MiviTro.Actions;
@@ -55,7 +55,7 @@ namespace MiviTro.Professional.ActionUtility
         {
             if (!IsStarted|| Render == null)
                 return;
-            if (Control.MouseButtons!=MouseButtons.None)
+            if (System.Windows.Forms.Control.MouseButtons!=MouseButtons.None)
                 return;
             if (matRot == null)
                 return;
@@ -349,7 +349,7 @@ namespace MiviTro.Professional.ActionUtility
             }
             else
             {
-                if (this.Render.GlobalProperties.DynamicRotFlag == vdRenderGlobalProperties.DynamicRotFlagEnum.RelativeToPickedPoint
+                if (this.Render.GlobalProperties.DynamicRotFlag == vdRenderGlobalProperties.DynamicRotFlags.RelativeToPickedPoint
                     && Render.ControlRender != null)
                 {
                     Point spp = Render.MousePosition();
@@ -460,7 +460,7 @@ namespace MiviTro.Professional.ActionUtility
                 UpdateReferenceProperties();
                 return;
             }
-            if (e.Button == mLayout.Document.PanMouseButton && (ValueTypeProp & valueType.HOLDKEYANDMOUSEINPUT) == valueType.HOLDKEYANDMOUSEINPUT)
+            if ((int)e.Button == (int)mLayout.Document.PanMouseButton && (ValueTypeProp & valueType.HOLDKEYANDMOUSEINPUT) == valueType.HOLDKEYANDMOUSEINPUT)
             {
                 ActionPan p = new ActionPan(new Point(e.X, e.Y), mLayout);
                 mLayout.ActionAdd(p);

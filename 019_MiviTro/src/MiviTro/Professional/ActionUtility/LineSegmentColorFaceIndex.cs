@@ -215,7 +215,7 @@ namespace MiviTro.Professional.ActionUtility
 
             // Holding every bit of SelectActionKey switches to toggle mode: a picked edge is
             // removed if present and added if not.
-            bool steek = ((BaseAction.PressedKeyCode & (int)Render.GlobalProperties.SelectActionKey) == (int)Render.GlobalProperties.SelectActionKey);
+            bool steek = (((int)BaseAction.PressedKeyCode & (int)Render.GlobalProperties.SelectActionKey) == (int)Render.GlobalProperties.SelectActionKey);
             vdArray<LineSegmentColorFaceIndex> ret = SelectEdges(this.GdiMouseLocation);
             // Without toggle or PickAdd, a click replaces the selection. This happens even when
             // the click hits nothing, so an empty click clears it.
@@ -535,7 +535,7 @@ namespace MiviTro.Professional.ActionUtility
                 return;
             }
             if (e.Button != System.Windows.Forms.MouseButtons.Left) return;
-            bool steek = ((BaseAction.PressedKeyCode & (int)Render.GlobalProperties.SelectActionKey) == (int)Render.GlobalProperties.SelectActionKey);
+            bool steek = (((int)BaseAction.PressedKeyCode & (int)Render.GlobalProperties.SelectActionKey) == (int)Render.GlobalProperties.SelectActionKey);
 
             int ret = SelectFaces(GdiMouseLocation);
 

@@ -1,4 +1,3 @@
-using MiviTro.Professional.Interfaces;
 using System.Resources;
 using System.Drawing;
 using System.ComponentModel;
@@ -11,7 +10,6 @@ using MiviTro;
 using MiviTro.Professional.ActionUtility;
 using MiviTro.Professional.Dialogs;
 using System.ComponentModel.Design;
-using MiviTro.Professional.CustomizationSettings;
 
 
 namespace MiviTro.Professional.ActionUtility

@@ -29,7 +29,7 @@ namespace MiviTro.Professional.ActionUtility
      ClassInterface(ClassInterfaceType.None),
      ComDefaultInterface(typeof(IUtility)),Guid("835BBAC9-6FAB-48E1-82DA-96B3721A89C5")
     ]
-    public sealed class Utility : BaseObject, IUtility
+    public sealed class Utility : MiviTro.Serialize.BaseObject, IUtility
     {
         internal string[] mUserStrings = null;
         private vdLayout mLayout;
@@ -186,7 +186,7 @@ namespace MiviTro.Professional.ActionUtility
         /// translation. Every prompt method that applies these values calls this with (null, null)
         /// afterwards, so a list is used by one prompt only.
         /// </summary>
-        public void SetAcceptedStringValues(string[] userStrings, object defaultValue)
+        public void SetAcceptedStringValues(string[] userStrings, object defaultValue = null)
         {
             mDefaultValue = defaultValue;
             mUserStrings = null;
@@ -381,7 +381,7 @@ namespace MiviTro.Professional.ActionUtility
         /// accepted strings are cleared only on the exit paths, so the second prompt still offers
         /// them.
         /// </summary>
-        public object getUserAngle(gPoint reference)
+        public object getUserAngle(gPoint reference = null)
         {
             if (reference == null)
             {
@@ -426,7 +426,7 @@ namespace MiviTro.Professional.ActionUtility
         /// Works the same way as getUserAngle, but with the DISTANCE flag: a typed distance returns
         /// at once, and a picked point becomes the base of the rubber band.
         /// </summary>
-        public object getUserDist(gPoint reference)
+        public object getUserDist(gPoint reference = null)
         {
             if (reference == null)
             {
@@ -881,7 +881,7 @@ namespace MiviTro.Professional.ActionUtility
                 retset.SetUnRegisterDocument(Layout.Document);
                 gPoints pts = new gPoints();
                 pts.AddRange(retrect);
-                retset.Select(action.IsCrossing ? RenderSelect.SelectingMode.CrossingWindow : RenderSelect.SelectingMode.Window, pts);
+                retset.Select(action.IsCrossing ? RenderSelect.SelectingMode.CrossingWindowRectangle : RenderSelect.SelectingMode.WindowRectangle, pts);
             }
             return err;
         }

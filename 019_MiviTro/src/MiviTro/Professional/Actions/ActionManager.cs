@@ -1,4 +1,4 @@
-namespace MiviTro.Professional.Actions
+﻿namespace MiviTro.Professional.Actions
 {
 	using System;
 	using System.IO;
@@ -61,7 +61,7 @@ namespace MiviTro.Professional.Actions
             mGripOn.ClearAllGrips(null);
         }
 
-        public ActionManager(vdLayout layout, vdViewport viewPort)
+        public ActionManager(vdLayout layout, vdViewport viewPort = null)
 			: base()
 		{
 			mLayout=layout;
@@ -336,6 +336,11 @@ namespace MiviTro.Professional.Actions
         {
             if (mLayout == null) return;
             mLayout.Refresh();
+        }
+
+        internal void DrawGrips()
+        {
+            DrawGrips(Render);
         }
 
         internal void DrawGrips(ActionWrapperRender render)

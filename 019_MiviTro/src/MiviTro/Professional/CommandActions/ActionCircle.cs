@@ -7,7 +7,6 @@ using MiviTro.Professional.vdObjects;
 using MiviTro;
 using MiviTro.Serialize;
 using MiviTro.Render;
-using MiviTro.Units;
 using System.Windows.Forms;
 
 

@@ -8,7 +8,6 @@ using MiviTro.Professional.vdObjects;
 using MiviTro;
 using MiviTro.Serialize;
 using MiviTro.Render;
-using MiviTro.Units;
 using MiviTro.Professional.Constants;
 using System.Windows.Forms;
 

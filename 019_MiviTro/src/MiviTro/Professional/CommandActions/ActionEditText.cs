@@ -8,7 +8,6 @@ using MiviTro.Geometry;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Render;
 
 namespace MiviTro.Professional.CommandActions

@@ -227,7 +227,7 @@ namespace MiviTro.Professional.CommandActions
                 m.Multiply(Layout.Document.User2WorldMatrix);
                 return m;
             }
-            if (mParameter == ActionTransformParameter.Position)
+            if (mParameter == ActionTransformParameter.Translation)
             {
                 gPoint mBasePoint = Layout.Document.World2UserMatrix.Transform(rpt);
                 gPoint mpt= Layout.RealWorldToRealUCSPoint(opt, Layout.Document.MouseElevation);
@@ -370,7 +370,7 @@ namespace MiviTro.Professional.CommandActions
             // A move only translates, so the original figures are drawn under a pushed render
             // matrix. Every other transform is applied to temporary copies, since it can change
             // geometry the render matrix cannot show.
-            if (mParameter == ActionTransformParameter.Position)
+            if (mParameter == ActionTransformParameter.Translation)
                 return false;
             return true;
         }

@@ -3,7 +3,6 @@ using MiviTro.Geometry;
 using MiviTro.Professional.Actions;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.ErrorObjects;
 using System.Runtime.InteropServices;
 using System.Security.Permissions;
 

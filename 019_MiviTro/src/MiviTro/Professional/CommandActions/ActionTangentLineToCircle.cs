@@ -7,7 +7,6 @@ using MiviTro.Professional.Utilities;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Render;
-using MiviTro.Units;
 using MiviTro;
 using MiviTro.Serialize;
 using System.Windows.Forms;

@@ -9,7 +9,6 @@ using MiviTro.Geometry;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.ComponentModel;
 
 namespace MiviTro.Professional.CommandActions
 {

@@ -5,7 +5,6 @@ namespace MiviTro.Professional.CommandActions
 	using MiviTro.Professional.vdPrimaries;
 	using MiviTro.Professional.vdObjects;
 	using MiviTro.Professional.vdFigures;
-	using MiviTro.Professional.ComponentModel;
 	using MiviTro.Actions;
     using MiviTro.Serialize;
     using MiviTro.Professional.vdCollections;

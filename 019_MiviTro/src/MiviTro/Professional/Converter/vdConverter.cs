@@ -2,7 +2,6 @@ using System;
 
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Components;
-using ixvoTo;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdCollections;
  

@@ -15,9 +15,9 @@ namespace MiviTro.Professional.Dialogs
     System.Runtime.InteropServices.ComVisibleAttribute(true),
     System.Runtime.InteropServices.GuidAttribute("940E4D45-03F6-4f17-9FEE-0E66428D4B93")
     ]
-    public interface IFenberelDialogs
+    public interface IVdrawDialogs
     {
-        void InitializeFenberelDialogs(vdDocument Document);
+        void InitializeVdrawDialogs(vdDocument Document);
         /// <summary>
         /// All results come back through out parameters. Insertion point, scales and angle are
         /// typed as object so COM clients can receive them as variants.
@@ -64,7 +64,7 @@ namespace MiviTro.Professional.Dialogs
         int ColorDialogCancelLocationY { get; set; }
         int ColorDialogOKWidth { get; set; }
         int ColorDialogCancelWidth { get; set; }
-        FenberelDialogs.ColorDialogOKCancelAlignFlag ColorDialogOKCancelAlign { get; set; }
+        VdrawDialogs.ColorDialogOKCancelAlignFlag ColorDialogOKCancelAlign { get; set; }
         System.Drawing.Color PointCrossColor { get; set; }
     }
 }

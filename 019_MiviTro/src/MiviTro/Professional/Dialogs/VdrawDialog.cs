@@ -7,14 +7,12 @@ using System.Drawing;
 using System.Runtime.InteropServices;
 using Microsoft.Win32;
 using MiviTro;
-using MiviTro.Math;
 using MiviTro.Professional;
 using MiviTro.Serialize;
 using MiviTro.Geometry;
 using MiviTro.Actions;
 using MiviTro.Render;
 using MiviTro.Professional.Utilities;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Professional.Exceptions; 
 using MiviTro.Professional.ActionUtilities; 
 using MiviTro.Professional.vdFigures;
@@ -22,13 +20,7 @@ using MiviTro.Professional.vdCollections ;
 using MiviTro.Professional.vdPrimaries ;
 using MiviTro.Professional.vdObjects ;
 using MiviTro.Professional.Dialogs;
-using MiviTro.Professional.GraphicsDXF;       
-using MiviTro.Professional.GraphicsPDF;       
-using MiviTro.Professional.Printing; 
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.vdOptions;
-using MiviTro.Professional.PrinterSetting;
-using MiviTro.Threading;
 
 namespace MiviTro.Professional.Dialogs
 {       
@@ -373,21 +365,21 @@ namespace MiviTro.Professional.Dialogs
       /// Without an explicit owner, the document's active action control owns the dialog so it
       /// stays modal to the drawing.
       /// </summary>
-      public static System.Windows.Forms.DialogResult ShowDialog (System.Windows.Forms.CommonDialog dlg , vdDocument doc , System.Windows.Forms.IWin32Window owner )
+      public static System.Windows.Forms.DialogResult ShowDialog (System.Windows.Forms.CommonDialog dlg , vdDocument doc , System.Windows.Forms.IWin32Window owner = null )
       {
          if ( owner == null && doc != null  ) owner = doc.ActiveActionControl;
          return dlg.ShowDialog(owner);
       }
 
 
-      public static System.Windows.Forms.DialogResult ShowDialog (System.Windows.Forms.Form form , vdDocument doc , System.Windows.Forms.IWin32Window owner )
+      public static System.Windows.Forms.DialogResult ShowDialog (System.Windows.Forms.Form form , vdDocument doc , System.Windows.Forms.IWin32Window owner = null )
       {
          if ( owner == null && doc != null  ) owner = doc.ActiveActionControl;
          return form.ShowDialog(owner);
       }
 
       private vdDocument mDocument;
-      private Control mParentControl ;
+      private System.Windows.Forms.Control mParentControl ;
 		#region constructors-destructors-initializators
 
       public VdrawDialogs()
@@ -397,7 +389,7 @@ namespace MiviTro.Professional.Dialogs
       /// <summary>
       /// Both values are needed: every dialog method throws vdGeneralException if either is null.
       /// </summary>
-      public VdrawDialogs(vdDocument Document , Control parent)
+      public VdrawDialogs(vdDocument Document , System.Windows.Forms.Control parent)
 		{
          mDocument = Document ; 
             mParentControl = parent;

@@ -13,7 +13,6 @@ namespace MiviTro.Professional.Dialogs
   using MiviTro.Professional.vdObjects;
   using MiviTro.Professional.Components;
   using MiviTro.Professional.Utilities;
-  using MiviTro.Professional.Internal;
   using MiviTro.Professional.Resources;
   using MiviTro.Actions;
 

@@ -14,7 +14,6 @@ namespace MiviTro.Professional.Dialogs
   using MiviTro.Professional.Utilities;
   using MiviTro.Professional.Components;
   using MiviTro.Professional.Resources;
-  using MiviTro.Professional.Internal;
   using MiviTro.Generics;
   using MiviTro.Serialize;
   using MiviTro.Actions;

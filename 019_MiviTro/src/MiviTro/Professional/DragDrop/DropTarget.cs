@@ -46,7 +46,7 @@ namespace MiviTro.Professional.DragDrop
 			Winsert=null;
 		}
 
-		private Control control
+		private System.Windows.Forms.Control control
 		{
 			// Throws if the layout has no ActiveActionRender; callers test for a null result.
 			get{if (mLayout==null) return null;

@@ -10,7 +10,6 @@ using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.Utilities;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Dialogs;
-using MiviTro.Professional.ConstDefinitions;
 
 namespace MiviTro.Professional.PropertyList
 {

@@ -10,10 +10,8 @@ using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Serialize;
 using MiviTro.Render;
-using MiviTro.Professional.Database;
 using MiviTro.Professional.Utilities;
 using static MiviTro.Render.PrimitivesExport;
-using Activator = MiviTro.Serialize.Activator;
 
 namespace MiviTro.Professional.Serialize
 {

@@ -105,6 +105,7 @@ namespace MiviTro.Professional.Table
    [System.Runtime.InteropServices.Guid("124506EB-AC73-4526-A2A2-142CA123D0B7")]
    public class vdTableRecord : vdObject, IvdTableRecord
       {
+       public const string classname = "vdTableRecord";
          private string mName;
 
          public override bool SupportUndoWrite

@@ -7,7 +7,6 @@ namespace MiviTro.Professional.Table
 	using MiviTro.Serialize;
 	using MiviTro.Geometry;
 	using MiviTro.Generics;
-	using MiviTro.Professional.ComponentModel;
 	using MiviTro.Professional.vdCollections;
 	using MiviTro.Professional.vdObjects;
 
@@ -27,6 +26,7 @@ namespace MiviTro.Professional.Table
 	[ComVisible(true), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(IvdTable)), Guid("0035CCA0-D5D9-4bca-AEDF-8469D7EE9099")]
 	public class vdTable : vdObject,IEnumerable, IvdTable
 	{
+	    public const string classname = "vdTable";
 		#region vdObject interface
 		public override bool SupportUndoWrite
         {

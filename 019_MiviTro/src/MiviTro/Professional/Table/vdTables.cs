@@ -8,7 +8,6 @@ namespace MiviTro.Professional.Table
 	using MiviTro.Serialize;
 	using MiviTro.Geometry;
 	using MiviTro.Generics;
-	using MiviTro.Professional.ComponentModel;
 	using MiviTro.Professional.vdCollections;
 	using MiviTro.Professional.vdObjects;
 
@@ -21,6 +20,7 @@ namespace MiviTro.Professional.Table
 	[ComVisible(true), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(IvdTables)), Guid("DA0C4E84-B463-4f2f-820C-F25AF4A41170")]
 	public class vdTables : vdObject,IEnumerable, IvdTables
 	{
+	    public const string classname = "vdTables";
 		#region vdObject interface
 		public override bool SupportUndoWrite
         {

@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Reflection;
@@ -582,7 +582,7 @@ namespace MiviTro.Professional.Utilities
                 // requested extension, because SaveAs picks the format from the extension.
                 string tempfile = System.IO.Path.GetTempFileName();
                 System.IO.File.Delete(tempfile);
-                tempfile = System.IO.Path.GetTempPath() + Professional.Global.vdGlobals.GetFileNameWithoutExtension(tempfile) + fileTypeExtension;
+                tempfile = System.IO.Path.GetTempPath() + vdGlobals.GetFileNameWithoutExtension(tempfile) + fileTypeExtension;
                 MemoryStream memStream = null;
                 try
                 {
@@ -632,7 +632,7 @@ namespace MiviTro.Professional.Utilities
             {
                 string tempfile = System.IO.Path.GetTempFileName();
                 System.IO.File.Delete(tempfile);
-                tempfile = System.IO.Path.GetTempPath() + Professional.Global.vdGlobals.GetFileNameWithoutExtension(tempfile) + fileTypeExtension;
+                tempfile = System.IO.Path.GetTempPath() + vdGlobals.GetFileNameWithoutExtension(tempfile) + fileTypeExtension;
                 bool ret = false;
                 
                 try
@@ -736,6 +736,7 @@ namespace MiviTro.Professional.Utilities
     [Guid("9BA70F80-F627-471C-84BD-9C5337CB9774")]
     public class GlobalUtilities: IGlobalUtilities
     {
+        public const string classname = "GlobalUtilities";
         /// <summary>
         /// Splits str on the separator and returns every piece, including the text after the last
         /// separator.
@@ -795,7 +796,7 @@ namespace MiviTro.Professional.Utilities
         public string getuservalue(string SectionName, string defaultValue)
         {
             // Reads from HKEY_CURRENT_USER, so values are per Windows user.
-            return Professional.Global.vdGlobals.getuservalue(Microsoft.Win32.Registry.CurrentUser, SectionName, defaultValue);
+            return vdGlobals.getuservalue(Microsoft.Win32.Registry.CurrentUser, SectionName, defaultValue);
         }
 
         /// <summary>
@@ -803,7 +804,7 @@ namespace MiviTro.Professional.Utilities
         /// </summary>
         public void writeuservalue(string SectionName, string Value)
         {
-            Professional.Global.vdGlobals.writeuservalue(Microsoft.Win32.Registry.CurrentUser, SectionName, Value);
+            vdGlobals.writeuservalue(Microsoft.Win32.Registry.CurrentUser, SectionName, Value);
         }
 
         /// <summary>
@@ -812,17 +813,17 @@ namespace MiviTro.Professional.Utilities
         /// <param name="FilePath">The path of the file.</param>
         public string GetDirectoryName(string FilePath)
         {
-            return Professional.Global.vdGlobals.GetDirectoryName(FilePath);
+            return vdGlobals.GetDirectoryName(FilePath);
         }
 
 		public string GetFileName(string FilePath)
 		{
-			return Professional.Global.vdGlobals.GetFileName(FilePath);
+			return vdGlobals.GetFileName(FilePath);
 		}
 
 		public string GetFileNameWithoutExtension(string FilePath)
 		{
-			return Professional.Global.vdGlobals.GetFileNameWithoutExtension(FilePath);
+			return vdGlobals.GetFileNameWithoutExtension(FilePath);
 		}
 
         /// <summary>
@@ -848,7 +849,7 @@ namespace MiviTro.Professional.Utilities
         public string GetTTFFileName(string TTFFontName)
         {
             // No document is passed, so the lookup runs without document-specific font paths.
-            return Professional.vdObjects.vdDocument.GetTTFFileName(TTFFontName, null);
+            return grTextStyle.GetTTFFileName(TTFFontName, null);
         }
 
         /// <summary>
@@ -856,7 +857,7 @@ namespace MiviTro.Professional.Utilities
         /// </summary>
         public string GetTTFFontName(string TTFFileName)
         {
-            return Professional.vdObjects.vdDocument.GetTTFFontName(TTFFileName, null);
+            return grTextStyle.GetTTFFontName(TTFFileName, null);
         }
         /// <summary>
         /// Returns the specified UTC date and time expressed as a Windows file time.

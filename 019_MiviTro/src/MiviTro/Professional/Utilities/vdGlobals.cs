@@ -6,7 +6,6 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Serialize;
 using MiviTro.Geometry;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Render;
 using System.Text;
 using MiviTro.Generics;
@@ -260,7 +259,7 @@ namespace MiviTro.Professional.Utilities
         /// </summary>
         static public string getuservalue(RegistryKey baseRegistryPath, string SectionName, string defaultValue)
         {
-            return Serialize.Activator.getuservalue(baseRegistryPath,SectionName, defaultValue, "");
+            return MiviTro.Serialize.Activator.getuservalue(baseRegistryPath,SectionName, defaultValue, "");
         }
 
         /// <summary>
@@ -268,7 +267,7 @@ namespace MiviTro.Professional.Utilities
         /// </summary>
         static public void writeuservalue(Microsoft.Win32.RegistryKey baseRegistryPath, string SectionName, string Value)
         {
-            Serialize.Activator.writeuservalue(baseRegistryPath, SectionName, Value, "");
+            MiviTro.Serialize.Activator.writeuservalue(baseRegistryPath, SectionName, Value, "");
         }
 
         /// <summary>

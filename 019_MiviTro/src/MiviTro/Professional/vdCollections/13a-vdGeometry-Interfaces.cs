@@ -8,11 +8,7 @@ using System.Drawing.Imaging;
 using System.Windows.Forms;
 using MiviTro.Generics;
 using MiviTro.Geometry;
-using MiviTro.Professional.ConstantCollection;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.Copier;
-using MiviTro.Professional.Exception;
-using MiviTro.Professional.PluginCore;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdEventArgs;
 using MiviTro.Professional.vdFigures;
@@ -20,7 +16,6 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Render;
 using MiviTro.Serialize;
-using vdStandardTablesSupport;
 using static System.Collections.Specialized.BitVector32;
 
 namespace MiviTro.Professional.vdCollections

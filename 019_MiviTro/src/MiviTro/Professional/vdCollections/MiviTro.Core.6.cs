@@ -22,6 +22,7 @@ namespace MiviTro.Professional.vdCollections
     [ClassInterface(ClassInterfaceType.None), Guid("B857C836-709C-4147-AF0A-BB8CF5071161"), TypeConverter, ComVisible(true), Editor(typeof(vdCollectionDialogEditor), typeof(UITypeEditor)), GlobalizedCategory("Collections"), ComDefaultInterface(typeof(IvdDimstyles))]
     public sealed class vdDimstyles : vdBaseObject, IEnumerable, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IvdDimstyles, IvdBaseObject, IBaseObject, IvdCollectionMove
     {
+        public const string classname = "vdDimstyles";
         private Dictionary<string, object> mdictionary = new Dictionary<string, object>(new vdStringEqualityComparer());
         private Dictionary<int, object> mdictionaryid = new Dictionary<int, object>();
         private vdArray<resolveproperty> resolvelist = new vdArray<resolveproperty>();

@@ -22,6 +22,7 @@ namespace MiviTro.Professional.vdCollections
     [Guid("5CE9F53F-202C-46EB-A559-0CC30F5EDEE7")]
     public sealed class vdSelections : vdBaseObject, IvdSelections
 	{
+        public const string classname = "vdSelections";
 		/// <summary>
 		/// Overrides the ToString method.
 		/// </summary>
@@ -450,6 +451,7 @@ namespace MiviTro.Professional.vdCollections
     [Guid("4D7B75E6-F0E2-45C9-8319-A3FF43A7ED0D")]
     public class StringArray : MiviTro.Serialize.BaseObject, IEnumerable, IVDSerialise, ICloneable, IStringArray, IvdValueTypeCollection, IListAdd
     {
+        public const string classname = "StringArray";
 
 		/// <summary>
 		/// Overrides the ToString method.
@@ -723,6 +725,7 @@ namespace MiviTro.Professional.vdCollections
 
 	internal class TableNameArray : StringArray
 	{
+	    public const string classname = "TableNameArray";
         /// <summary>
         /// Keys are ordered and compared ignoring case, so "Abc" and "ABC" count as one entry.
         /// Enumeration, indexing and ToStringArray all follow the sorted order, not the insertion
@@ -843,6 +846,7 @@ namespace MiviTro.Professional.vdCollections
     [Guid("6F9AAC73-3013-4BEF-BAFD-CD033B2F0295")]
     public sealed class vdTextstyles : vdBaseObject, IEnumerable, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IvdTextstyles, IvdCollectionMove
 	{
+        public const string classname = "vdTextstyles";
 
 		/// <summary>
 		/// Represents the ItemType. In this case this method return the vdTextstyle type.

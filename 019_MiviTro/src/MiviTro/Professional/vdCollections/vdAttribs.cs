@@ -174,6 +174,7 @@ namespace MiviTro.Professional.vdCollections
   [EditorAttribute(typeof(vdCollectionDialogEditorNOSorted), typeof(UITypeEditor))]
   public sealed class vdAttribs : vdBaseObject, IvdObjectCollection, IvdObjectCollectionAddItem, MiviTro.Generics.IItemTypeCollection, IvdAttribs, IvdCollectionMove, ICompareHash
 	{
+      public const string classname = "vdAttribs";
 		/// <summary>
 		/// Get the System.Type of the items of the collection.
 		/// </summary>

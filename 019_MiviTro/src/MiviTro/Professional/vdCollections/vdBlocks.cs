@@ -1,13 +1,10 @@
 using MiviTro.Professional;
 using MiviTro.Professional.Exceptions;
-using MiviTro.Professional.MemoryManager;
 using MiviTro.Professional.Utilities;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.vdUiClasses;
 using MiviTro.Serialize;
-using MiviTro.vdForms;
 using MiviTro.Generics;
 using System;
 using System.Collections;
@@ -47,13 +44,14 @@ namespace MiviTro.Professional.vdCollections
 	/// <seealso cref="vdPrimaries.vdBlock"/>
 	    [TypeConverter(typeof(System.ComponentModel.ExpandableObjectConverter))]
 	    [EditorAttribute(typeof(MiviTro.Generics.vdCollectionDialogEditor), typeof(System.Drawing.Design.UITypeEditor))]
-        [GlobalizedCategoryAttribute("Collections")]
+        [GlobalizedCategory("Collections")]
         [System.Runtime.InteropServices.ComVisibleAttribute(true)]
         [System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)]
         [System.Runtime.InteropServices.ComDefaultInterface(typeof(MiviTro.Professional.vdCollections.IvdBlocks))]
         [System.Runtime.InteropServices.GuidAttribute("D0EF0308-41FC-488F-9DA7-B8806AE8C446")]
-        public sealed class vdBlocks : vdBaseObject, System.Collections.IEnumerable, Professional.vdCollections.IvdObjectCollection, Professional.vdCollections.IvdObjectCollectionAddItem, Generics.IItemTypeCollection, IvdBlocks, vdObjects.IvdBaseObject, Serialize.IBaseObject, IvdCollectionMove, IvdClearEraseItems
+        public sealed class vdBlocks : vdBaseObject, System.Collections.IEnumerable, Professional.vdCollections.IvdObjectCollection, Professional.vdCollections.IvdObjectCollectionAddItem, Generics.IItemTypeCollection, IvdBlocks, vdObjects.IvdBaseObject, MiviTro.Serialize.IBaseObject, IvdCollectionMove, IvdClearEraseItems
 	{
+            public const string classname = "vdBlocks";
 
         /// <summary>
         /// Gets the type of vdBlock class.

@@ -2,11 +2,9 @@ namespace MiviTro.Professional.vdCollections
 {
     using System;
 
-    using vdDrawInterface;
     using vdObjects;
     using vdPrimaries;
     using vdFigures;
-    using vdGeometry;
     using Constants;
     using Serialize;
     using MiviTro.Geometry;
@@ -29,10 +27,11 @@ namespace MiviTro.Professional.vdCollections
                                    , MiviTro.Generics.IItemTypeCollection
                                    , IvdDeleted
                                    , IvdCurves
-                                   , Serialize.IScriptSerializeArray
+                                   , MiviTro.Serialize.IScriptSerializeArray
                                    , IvdCollectionMove
                                    , vdPrimaries.ICompareHash
-    {        
+    {
+        public const string classname = "vdCurves";        
         /// <summary>
         /// Counts curve-dependent children. It is kept in step on add, insert and remove, and reset
         /// by RemoveAll.
@@ -96,7 +95,7 @@ namespace MiviTro.Professional.vdCollections
         /// <summary>
         /// New paths default to XOr. This is also the scripted default given on Operation.
         /// </summary>
-        GpcWrapper.ClippingOperation operation = MiviTro.Geometry.GpcWrapper.ClippingOperation.XOr;
+        MiviTro.Geometry.GpcWrapper.ClippingOperation operation = MiviTro.Geometry.GpcWrapper.ClippingOperation.XOr;
        
         bool mDeleted;
         #region IvdDeleted
@@ -409,7 +408,7 @@ namespace MiviTro.Professional.vdCollections
             foreach (vdCurve item in this)
                 item.Update();
         }
-        public override void Serialize(Serialize.Serializer serializer)
+        public override void Serialize(MiviTro.Serialize.Serializer serializer)
         {
             base.Serialize(serializer);
             serializer.Serialize(operation, "operation");
@@ -424,7 +423,7 @@ namespace MiviTro.Professional.vdCollections
 
         }
 
-        public override bool DeSerialize(Serialize.DeSerializer deserializer, string fieldname, object value)
+        public override bool DeSerialize(MiviTro.Serialize.DeSerializer deserializer, string fieldname, object value)
         {
             if (base.DeSerialize(deserializer, fieldname, value) == true) return true;
             if (fieldname == "operation")
@@ -511,7 +510,7 @@ namespace MiviTro.Professional.vdCollections
                 if (!(entity is vdLine) && !(entity is vdArc) && !(entity is vdPolyline))
                     return false;
 
-                if ((entity is vdPolyline) && (((vdPolyline)entity).SPlineFlag != VdConstAplineFlag.SplNone))
+                if ((entity is vdPolyline) && (((vdPolyline)entity).SPlineFlag != VdConstSplineFlag.SFlagSTANDARD))
                     return false;
 
                 validSet.AddItem(entity, false, vdSelection.AddItemCheck.Nochecking);                    

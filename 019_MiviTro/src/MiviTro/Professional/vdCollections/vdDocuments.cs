@@ -31,6 +31,7 @@ namespace MiviTro.Professional.vdCollections
     #endregion
     public sealed class vdDocuments : vdBaseObject, IvdDocuments
     {
+        public const string classname = "vdDocuments";
         public override string ToString()
         {
             return Count.ToString() + " Items";

@@ -8,15 +8,12 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.Utilities;
-using MiviTro.Professional.PropertyParser;
 using MiviTro.Generics;
 using MiviTro.Professional.ActionUtilities;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.Exceptions;
 using MiviTro.Render;
 using MiviTro.Geometry;
-using MiviTro.Render.OpenGL;
-using MiviTro.Collections;
 
 namespace MiviTro.Professional.vdCollections
 {
@@ -34,6 +31,7 @@ namespace MiviTro.Professional.vdCollections
 	[GlobalizedCategory("Collections")]
 	public sealed class vdEntities : vdBaseObject , IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IvdEntities, IvdCollectionMove, IvdClearEraseItems, IFindFigureItem
 	{
+	    public const string classname = "vdEntities";
 		#region Private members
 		Box mBounds=new Box();
 		System.Collections.Generic.Dictionary<int, object> mdictionary = new System.Collections.Generic.Dictionary<int, object>();
@@ -548,7 +546,7 @@ namespace MiviTro.Professional.vdCollections
             // The clone takes over the original's handle, and the insert's attributes take over
             // theirs one by one, so references by handle now point to the copy. The original is
             // removed from the handle table first so the handle is not claimed by two objects.
-            vdFigure cpy = fig.Clone(null, vdObject.vdCloneFlags.FullClone | vdObject.vdCloneFlags.StoreClone) as vdFigure;
+            vdFigure cpy = fig.Clone(null, vdPrimary.CloneFlagFullCopy) as vdFigure;
             ulong hid = fig.HandleId; 
             Document.RemoveObjectFromHandleTable(fig); 
             cpy.ModifyHandle(hid,Document);

@@ -27,6 +27,7 @@ namespace MiviTro.Professional.vdCollections
     ]
     public class vdGroups:vdBaseObject,IEnumerable,IvdObjectCollection,IvdObjectCollectionAddItem,IItemTypeCollection,IvdGroups
     {
+        public const string classname = "vdGroups";
         private bool mIgnoreGroups;
 
         /// <summary>

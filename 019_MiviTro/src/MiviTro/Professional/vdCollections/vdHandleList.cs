@@ -19,6 +19,7 @@ namespace MiviTro.Professional.vdCollections
     [Guid("4D08B021-C1F5-408a-950A-1D23F28FDAF9"), ComVisible(true), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(IvdHandleList))]
     public sealed class vdHandleList : vdBaseObject, IEnumerable, IvdHandleList
     {
+        public const string classname = "vdHandleList";
         
         /// <summary>
         /// The key set always matches the list contents. The stored int is set when an item is

@@ -32,6 +32,7 @@ namespace MiviTro.Professional.vdCollections
         , IItemTypeCollection, IvdHatchPatterns, IvdCollectionMove
 #pragma warning restore CS0618 // Type or member is obsolete
     {
+        public const string classname = "vdHatchPatterns";
         [BrowsableAttribute(false)]
         public System.Type ItemType
         {

@@ -26,6 +26,7 @@ namespace MiviTro.Professional.vdCollections
 	[System.ComponentModel.TypeConverter]
 	public   sealed class vdLayers : MiviTro.Professional.vdObjects.vdBaseObject ,System.Collections.IEnumerable,IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IvdLayers, IvdCollectionMove, IvdClearEraseItems, IgrLayers
 	{
+	    public const string classname = "vdLayers";
 		[System.ComponentModel.Browsable(false)]
 		public Type ItemType
 		{

@@ -27,6 +27,7 @@ namespace MiviTro.Professional.vdCollections
 	[ComVisible(true)]
 	public class vdLayersFilters: MiviTro.Professional.vdObjects.vdBaseObject,System.Collections.IEnumerable,IvdLayersFilters
 	{
+	    public const string classname = "vdLayersFilters";
 		MiviTro.Generics.vdArray<vdLayersFilter> mList = new MiviTro.Generics.vdArray<vdLayersFilter>();
 
 		/// <summary>

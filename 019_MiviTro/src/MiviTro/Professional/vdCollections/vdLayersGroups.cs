@@ -11,7 +11,6 @@ using MiviTro.Professional.vdPrimaries;
 using System.ComponentModel;
 using MiviTro.Render;
 using System.Runtime.InteropServices;
-using MiviTro.Professional.Constants.Default;
 
 namespace MiviTro.Professional.vdCollections
 {
@@ -27,6 +26,7 @@ namespace MiviTro.Professional.vdCollections
     [Guid("60E5D2DC-8071-4eae-8BE6-7F619B31D702")]
     public class vdLayersGroups : vdBaseObject, IEnumerable, IvdLayersGroups
     {
+        public const string classname = "vdLayersGroups";
         vdArray<vdLayersGroup> mList = new vdArray<vdLayersGroup>();
         Dictionary<string, object> mdictionary = new Dictionary<string, object>(new vdStringEqualityComparer());
         Dictionary<int, object> mdictionaryid = new Dictionary<int, object>();

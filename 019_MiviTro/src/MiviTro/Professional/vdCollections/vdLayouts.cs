@@ -11,9 +11,7 @@ using MiviTro.Render;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.MemoryManagment;
 using System.Runtime.InteropServices;
-using MiviTro.Professional.Constants.Default;
 using MiviTro.Professional.Exceptions;
 
 namespace MiviTro.Professional.vdCollections
@@ -31,6 +29,7 @@ namespace MiviTro.Professional.vdCollections
     [Guid("49617ECD-BE38-4B92-BCBB-DC0A2C2682C8")]
     public sealed class vdLayouts : vdBaseObject, IEnumerable, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IvdLayouts, IvdCollectionMove
     {
+        public const string classname = "vdLayouts";
         Dictionary<int, object> mdictionary = new Dictionary<int, object>();
         vdArray<vdLayout> mList = new vdArray<vdLayout>();
 

@@ -11,9 +11,7 @@ using MiviTro.Professional.Constants;
 using MiviTro.Geometry;
 using MiviTro.Render;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.MemoryManagment;
 using System.Runtime.InteropServices;
-using MiviTro.Professional.Constants.Default;
 
 namespace MiviTro.Professional.vdCollections
 {
@@ -30,6 +28,7 @@ namespace MiviTro.Professional.vdCollections
     [Guid("4FF6C467-75B7-4282-AFA5-B3F51D5E2F17")]
     public sealed class vdLights : vdBaseObject, IEnumerable, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IvdLights, IvdCollectionMove
     {
+        public const string classname = "vdLights";
         Dictionary<int, object> mdictionary = new Dictionary<int, object>();
         vdLight mDefault = new vdLight();
         vdArray<vdLight> mList = new vdArray<vdLight>();

@@ -31,6 +31,7 @@ namespace MiviTro.Professional.vdCollections
     [Guid("56AD7891-2DEA-4861-9428-3DE172347FEB")]
 	public sealed class vdLineTypes : vdBaseObject, IEnumerable, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IvdLineTypes, IvdCollectionMove
 	{
+	    public const string classname = "vdLineTypes";
 		#region Dictionary's Functions
 
         /// <summary>

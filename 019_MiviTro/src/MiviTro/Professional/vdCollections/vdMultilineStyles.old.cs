@@ -16,13 +16,14 @@ namespace MiviTro.Professional.vdCollections
  
     [TypeConverter(typeof(vdOwnerCollection.vdObjectArrayConverter))]
     [Editor(typeof(vdCollectionDialogEditor),typeof(System.Drawing.Design.UITypeEditor))]
-    [GlobalizedCategoryAttribute("Collections")]
+    [GlobalizedCategory("Collections")]
     [ComVisible(true)]
     [ClassInterface(ClassInterfaceType.None)]
     [ComDefaultInterface(typeof(IvdMultilineStyles))]
     [Guid("3FDCF1B5-975A-4bff-AF4A-E2614D94AF4D")]
     public class vdMultilineStyles : vdBaseObject, IEnumerable, IvdObjectCollection, IvdObjectCollectionAddItem, MiviTro.Generics.IItemTypeCollection, IvdMultilineStyles
     {
+        public const string classname = "vdMultilineStyles";
         /// <summary>
         /// Only the name index is rekeyed; the id index stays as it is. Add throws if newName is
         /// already in use.

@@ -22,13 +22,14 @@ namespace MiviTro.Professional.vdCollections
 
     [TypeConverter(typeof(vdOwnerCollection.vdObjectArrayConverter))]
     [Editor(typeof(vdCollectionDialogEditor), typeof(System.Drawing.Design.UITypeEditor))]
-    [GlobalizedCategoryAttribute("Collections")]
+    [GlobalizedCategory("Collections")]
     [ComVisible(true)]
     [ClassInterface(ClassInterfaceType.None)]
     [ComDefaultInterface(typeof(IvdNamedUCSs))]
     [Guid("73A65FED-725A-465f-9C32-73A4B4D26809")]
     public class vdNamedUCSs : vdBaseObject,IEnumerable, IvdObjectCollection, IvdObjectCollectionAddItem, MiviTro.Generics.IItemTypeCollection, IvdNamedUCSs
     {
+        public const string classname = "vdNamedUCSs";
         private vdArray<MiviTro.Professional.vdPrimaries.vdNamedUCS> mList = new vdArray<MiviTro.Professional.vdPrimaries.vdNamedUCS>();
         /// <summary>
         /// Only ids are indexed here, so FindName scans the list linearly.

@@ -25,6 +25,7 @@ namespace MiviTro.Professional.vdCollections
     [Guid("CC5F2A3D-C33D-45D7-B850-2A4EE85A3DC8")]
     public class vdObjectArray : MiviTro.Serialize.BaseObject, IEnumerable,IVDSerialise,ICloneable, IvdObjectArray
     {
+        public const string classname = "vdObjectArray";
         private vdArray<object> mList = new vdArray<object>();
         /// <summary>
         /// Represents a collection of objects.

@@ -70,7 +70,7 @@ namespace MiviTro.Professional.vdCollections
         internal void FilterOut3dVisible_All()
         {
             vdRender render = RenderingObject as vdRender;
-            if (Count == 0 || mDocument == null || mDocument.OsnapModeVisibilty == OsnapMode.None || render == null || !render.ActiveRender.IsDepthBufferEnable)
+            if (Count == 0 || mDocument == null || mDocument.OsnapModeVisibilty == OsnapMode.NONE || render == null || !render.ActiveRender.IsDepthBufferEnable)
             {
                 return;
             }
@@ -94,7 +94,7 @@ namespace MiviTro.Professional.vdCollections
             {
                 // Only modes selected in the document's visibility mask are depth tested; NEA_3D
                 // points and all other modes are always kept.
-                if (osnap.Mode != OsnapMode.NEA_3D && (mDocument.OsnapModeVisibilty & osnap.Mode) != OsnapMode.None)
+                if (osnap.Mode != OsnapMode.NEA_3D && (mDocument.OsnapModeVisibilty & osnap.Mode) != OsnapMode.NONE)
                 {
                     gPoint screenPt = render.View2PixelMatrix.projectTransform(osnap);
                     // Maps projected z from the -1..1 range to the 0..1 depth range; for example,

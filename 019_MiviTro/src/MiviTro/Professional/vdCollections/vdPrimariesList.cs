@@ -221,7 +221,7 @@ namespace MiviTro.Professional.vdCollections
         {
             // Records the target position for the history before the move: 0 for send to back,
             // Count - 1 for bring to front.
-            this.ObjectPosition.AddObjectPositionHistory(Object, ToBack ? 0 : this.Count - 1, this);
+            ObjectPosition.AddObjectPositionHistory(Object, ToBack ? 0 : this.Count - 1, this);
             mList.ChangeOrder(Object, ToBack);
         }
 

@@ -23,6 +23,7 @@ namespace MiviTro.Professional.vdCollections
     [Browsable(false)]
     public sealed class vdProxyClasses : BaseObject, IVDSerialise, IEnumerable, IvdProxyClasses
     {
+        public const string classname = "vdProxyClasses";
 
         /// <summary>
         /// Keyed by the class's short name (CommonName, which Add(Type) takes from Type.Name). The
@@ -168,7 +169,7 @@ namespace MiviTro.Professional.vdCollections
         /// <summary>
         /// Each registered class adds its own type to the activator.
         /// </summary>
-        internal void AddTypeToActivator(Serialize.Activator actiVator)
+        internal void AddTypeToActivator(MiviTro.Serialize.Activator actiVator)
         {
             foreach (vdProxyClass k in this)
                 k.AddTypeToActivator(actiVator);

@@ -26,6 +26,7 @@ namespace MiviTro.Professional.vdCollections
     [System.Runtime.InteropServices.GuidAttribute("38B15CBA-F0A5-4E88-B63C-699D946810B9")]
     public sealed class vdSectionClips : vdBaseObject, IEnumerable, ISectionClips, IvdSectionClips, IItemTypeCollection, IvdObjectCollectionAddItem
     {
+        public const string classname = "vdSectionClips";
         /// <summary>
         /// Starts from the render's current status, so a render that is already breaking draws
         /// nothing. The loop also stops as soon as a message is waiting in the queue, returning

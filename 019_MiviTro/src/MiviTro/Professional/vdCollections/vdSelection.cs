@@ -12,11 +12,8 @@ using System.ComponentModel;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.Decoders;
-using MiviTro.Professional.Encoders;
 using MiviTro.Professional;
 using MiviTro.Professional.Exceptions;
-using MiviTro.Professional.vdActions;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Geometry;
@@ -125,6 +122,7 @@ namespace MiviTro.Professional.vdCollections
 	[ComVisible(true), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof (IvdSelection)), Guid("0437FBC7-D8C5-48AB-B6DA-4073222670E3")]
 	public sealed class vdSelection : vdBaseObject, IEnumerable, IvdSelection, IFindFigureItem, IvdObjectCollection, IvdObjectCollectionAddItem, MiviTro.Generics.IItemTypeCollection
 	{
+	    public const string classname = "vdSelection";
 		internal bool ForceFireFilterFigure = false;
 		bool mFreezeEvents = false;
         bool mIgnoreGroups = false;
@@ -860,7 +858,7 @@ namespace MiviTro.Professional.vdCollections
 
             if (render.Started)
             {
-                render.PushClipPerigram(new Matrix(),renderingArea.TogPoints(), GpcWrapper.ClippingOperation.Intersection); //set clipping
+                render.PushClipPerigram(new Matrix(),renderingArea.TogPoints(), MiviTro.Geometry.GpcWrapper.ClippingOperation.Intersection); //set clipping
                 try
                 {
                     // A handler returning true replaces the default background fill or the entity
@@ -1083,7 +1081,7 @@ namespace MiviTro.Professional.vdCollections
           /// </summary>
           All = (Scroll | Move | Copy),
         }
-        internal DragDropEffects DoDragDrop(Matrix WorldToUserMatrix, Control control, DragDropEffects DropEffect,gPoint WorldBasePoint,Size ImageSize, vdFileProperties.ClipboardFormats flag)
+        internal DragDropEffects DoDragDrop(Matrix WorldToUserMatrix, System.Windows.Forms.Control control, DragDropEffects DropEffect,gPoint WorldBasePoint,Size ImageSize, vdFileProperties.ClipboardFormats flag)
         {
             DragDropEffects res = DragDropEffects.None;
             if (control == null) return res;

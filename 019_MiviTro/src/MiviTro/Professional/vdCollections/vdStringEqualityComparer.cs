@@ -45,10 +45,11 @@ namespace MiviTro.Professional.vdCollections
                                        , IvdObjectCollectionAddItem
                                        , MiviTro.Generics.IItemTypeCollection
                                        , IvdPolyCurves
-                                       , Serialize.IScriptSerializeArray
+                                       , MiviTro.Serialize.IScriptSerializeArray
                                        , IvdCollectionMove
                                        , vdPrimaries.ICompareHash
-    {        
+    {
+        public const string classname = "vdPolyCurves";        
         /// <summary>
         /// Maps item Id to item and mirrors mList for fast membership tests. Every add, insert and
         /// remove path updates both.
@@ -413,7 +414,7 @@ namespace MiviTro.Professional.vdCollections
                 Object.InternalSetOwner(this);
             Object.SetDocument(this.Document, !this.IsDocumentRegister);
         }
-        public override void Serialize(Serialize.Serializer serializer)
+        public override void Serialize(MiviTro.Serialize.Serializer serializer)
         {
             base.Serialize(serializer);
             // Only undeleted items are counted, so _Count matches the number of _Item records
@@ -430,7 +431,7 @@ namespace MiviTro.Professional.vdCollections
 
         }
 
-        public override bool DeSerialize(Serialize.DeSerializer deserializer, string fieldname, object value)
+        public override bool DeSerialize(MiviTro.Serialize.DeSerializer deserializer, string fieldname, object value)
         {
             if (base.DeSerialize(deserializer, fieldname, value) == true) return true;
             if (fieldname == "_Item" && value != null)

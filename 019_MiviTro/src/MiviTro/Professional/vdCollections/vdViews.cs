@@ -12,7 +12,6 @@ using MiviTro.Professional.vdPrimaries;
 using MiviTro.Render;
 using MiviTro.Actions;
 
-using MiviTro.Professional.ComponentModel;
 namespace MiviTro.Professional.vdCollections
 {
     /// <summary>
@@ -34,6 +33,7 @@ namespace MiviTro.Professional.vdCollections
     [Editor(typeof(MiviTro.Generics.vdCollectionDialogEditor), typeof(System.Drawing.Design.UITypeEditor))]
     public class vdViews : vdBaseObject, IEnumerable, IItemTypeCollection, IvdObjectCollection, IvdObjectCollectionAddItem, IvdViews
     {
+        public const string classname = "vdViews";
         /// <summary>
         /// Holds the ordered views; mdictionary mirrors it by Id so membership checks do not scan
         /// the list. Every add and remove must update both.

@@ -7,7 +7,6 @@ using MiviTro.Geometry;
 using MiviTro.Generics;
 using MiviTro.Render;
 using MiviTro.Serialize;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 
@@ -78,6 +77,7 @@ namespace MiviTro.Professional.vdCollections
     [Editor(typeof(MiviTro.Professional.Dialogs.vdDialogEditor), typeof(System.Drawing.Design.UITypeEditor))]
     public sealed class vdXProperties : vdBaseObject, IEnumerable, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IvdXProperties, IvdCollectionMove
     {
+        public const string classname = "vdXProperties";
         
         /// <summary>
         /// Returns the type of <see cref="MiviTro.Professional.vdObjects.vdXProperty">vdXProperty</see>.

@@ -11,15 +11,10 @@ using MiviTro.Professional.vdFigures;
 using MiviTro.Serialize;
 using MiviTro.Professional.vdEventArgs;
 using MiviTro.Professional;
-using MiviTro.Professional.Exception;
 using MiviTro.Generics;
 using MiviTro.Render;
 using Microsoft.Win32;
-using MiviTro.Professional.PluginCore;
 using System.Drawing.Imaging;
-using vdStandardTablesSupport;
-using MiviTro.Professional.Copier;
-using MiviTro.Professional.ConstantCollection;
 using System.Collections.Specialized;
 using static System.Collections.Specialized.BitVector32;
 

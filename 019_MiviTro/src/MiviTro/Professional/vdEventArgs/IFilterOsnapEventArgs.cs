@@ -10,14 +10,11 @@ using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Serialize;
 using MiviTro.Professional;
-using MiviTro.Professional.Exception;
 using MiviTro.Professional.vdCommandLine;
 using MiviTro.Generics;
 using MiviTro.Render;
 using Microsoft.Win32;
 using MiviTro.Actions;
-using MiviTro.Professional.ACAD;
-using MiviTro.Professional.PluginCore;
 
 namespace MiviTro.Professional.vdEventArgs
 {

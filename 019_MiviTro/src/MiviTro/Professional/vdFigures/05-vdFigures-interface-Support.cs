@@ -8,16 +8,12 @@ using MiviTro.Geometry;
 using MiviTro.Professional.Constants;
 using MiviTro.Serialize;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.vdActions;
 using System.Collections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional;
-using MiviTro.Professional.Exception;
 using MiviTro.Generics;
 using MiviTro.Render;
 using Microsoft.Win32;
-using MiviTro.Professional.PluginCore;
-using vdStandardTablesSupport;
 
 namespace MiviTro.Professional.vdFigures
 {

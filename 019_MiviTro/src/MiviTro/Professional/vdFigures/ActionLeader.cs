@@ -1,5 +1,4 @@
 using MiviTro.Professional.vdObjects;
-using MiviTro.Professional.vdLists;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Geometry;

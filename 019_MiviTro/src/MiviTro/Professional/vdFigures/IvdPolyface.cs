@@ -6,7 +6,6 @@ using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Render;
-using MiviTro.Professional.ComponentModel;
 using ProgressArgs = MiviTro.Professional.Utilities.ProgressMeter;
 namespace MiviTro.Professional.vdFigures
 {

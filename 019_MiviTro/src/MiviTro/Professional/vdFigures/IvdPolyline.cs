@@ -72,7 +72,7 @@ namespace MiviTro.Professional.vdFigures
         /// <param name="equality">Specifies the allowed distance between this entity
         /// and <paramref name="figure"/> endpoints.</param>
         /// <returns>If succeed returns true else false.</returns>
-        bool JoinEntity(MiviTro.Professional.vdPrimaries.vdCurve figure, double equality);
+        bool JoinEntity(vdCurve figure, double equality);
         /// <summary>
         /// These tangents apply to the spline form that SPlineFlag selects.
         /// </summary>

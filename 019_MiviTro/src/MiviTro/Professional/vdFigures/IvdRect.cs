@@ -6,7 +6,6 @@ using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdObjects;
-using MiviTro.Professional.ComponentModel;
 
 namespace MiviTro.Professional.vdFigures
 {

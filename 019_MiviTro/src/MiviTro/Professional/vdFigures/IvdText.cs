@@ -7,7 +7,6 @@ using MiviTro.Render;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdObjects;
-using MiviTro.Professional.ComponentModel;
 
 namespace MiviTro.Professional.vdFigures
 {

@@ -5,7 +5,6 @@ using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
-using MiviTro.Professional.ComponentModel;
 
 namespace MiviTro.Professional.vdFigures
 {

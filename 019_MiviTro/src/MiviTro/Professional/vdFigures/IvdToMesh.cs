@@ -5,7 +5,6 @@ using MiviTro.Geometry;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Render;
-using MiviTro.Professional.ComponentModel;
 
 namespace MiviTro.Professional.vdFigures
 {

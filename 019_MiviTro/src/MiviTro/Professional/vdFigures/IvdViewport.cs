@@ -8,7 +8,6 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 using System.Drawing;
-using MiviTro.Professional.ComponentModel;
 
 
 namespace MiviTro.Professional.vdFigures

@@ -151,6 +151,7 @@ namespace MiviTro.Professional.vdFigures
 	[Guid("48C29244-7465-4fc4-B584-D8048FF6C738")]
 	public class MultiLineJoint : IVDSerialise, IMultiLineJoint
 	{
+	    public const string classname = "MultiLineJoint";
 		gPoint mMiterpoint;
 		Vertex mVertex;
 		double moffset;
@@ -260,6 +261,7 @@ namespace MiviTro.Professional.vdFigures
 	[Guid("3F6BAC85-BC6D-40ab-AACE-75916BCFF54F")]
 	public class MultiLineJoints : IVDSerialise, IEnumerable, IMultiLineJoints
 	{
+	    public const string classname = "MultiLineJoints";
 		vdArray<MultiLineJoint> mJoints = new vdArray<MultiLineJoint>();
 		/// <summary>
 		/// Creates a new instance

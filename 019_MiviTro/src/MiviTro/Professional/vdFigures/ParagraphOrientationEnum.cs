@@ -5,7 +5,6 @@ using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.Exceptions;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Professional.vdObjects;
 
 namespace MiviTro.Professional.vdFigures

@@ -15,6 +15,7 @@ namespace MiviTro.Professional.vdFigures
 	/// </summary>
 	internal class vd3pTriangle : gTriangle
 	{
+	    public const string classname = "vd3pTriangle";
 		/// <summary>
 		/// Plane coordinate system of the triangle, with P1 as origin and V as the z axis. Stays
 		/// null when the three points give no normal, and callers treat that as a degenerate

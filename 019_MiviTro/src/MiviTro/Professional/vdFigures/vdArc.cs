@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.ComponentModel;
 using MiviTro.Geometry;
 using MiviTro.Render;
 using System.Runtime.InteropServices;
@@ -7,7 +8,6 @@ using MiviTro.Generics;
 using MiviTro.Serialize;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.Exceptions;
-using MiviTro.Serialize.GeometryTypes;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.PropertyList;
 using MiviTro.Professional.vdObjects;
@@ -35,6 +35,7 @@ namespace MiviTro.Professional.vdFigures
       MiviTro.Geometry.IArcSegment,
       IvdAsPolyline
    {
+       public const string classname = "vdArc";
       [IgnoreFromObjectWalker]
       private vdHatchProperties mHatchProperties=null;
       private gPoint mCenter = null;
@@ -228,7 +229,7 @@ namespace MiviTro.Professional.vdFigures
          double bulge = Globals.Arc2Bulge(center,Radius,StartAngle,EndAngle);
          pline.VertexList.Add(new Vertex(gPoint.Polar(center, StartAngle, Radius), bulge));
          pline.VertexList.Add(new Vertex(gPoint.Polar(center, EndAngle, Radius), 0));
-         if (HatchProperties != null && HatchProperties.FillMode != HatchFillMode.None)
+         if (HatchProperties != null && HatchProperties.FillMode != VdConstFill.VdFillModeNone)
          {
             pline.VertexList.Add(new Vertex(center));
             pline.Flag=VdConstPlineFlag.PlFlagCLOSE;
@@ -252,7 +253,7 @@ namespace MiviTro.Professional.vdFigures
       {
          vdEntities entities = new vdEntities();
          entities.SetUnRegisterDocument(this.Document);
-         if (HatchProperties == null || HatchProperties.FillMode == HatchFillMode.None)
+         if (HatchProperties == null || HatchProperties.FillMode == VdConstFill.VdFillModeNone)
             return entities;
          if(Document!=null)
             Document.UndoHistory.PushEnable(false);
@@ -261,7 +262,7 @@ namespace MiviTro.Professional.vdFigures
             vdPolyhatch polyhatch = new vdPolyhatch();
             polyhatch.MatchProperties(this, null);
             vdCurves curves = new vdCurves();
-            curves.Operation = GpcWrapper.ClippingOperation.XOr;
+            curves.Operation = MiviTro.Geometry.GpcWrapper.ClippingOperation.XOr;
             polyhatch.PolyCurves.AddItem(curves);
             curves.AddItem(this.Clone(this.Document));
             curves.AddItem(new vdLine(this.getEndPoint(), this.Center));
@@ -769,7 +770,7 @@ namespace MiviTro.Professional.vdFigures
                if (mBoundBox.IsEmpty)
                {
                   this.mBoundBox.AddBox(Globals.getArcBox(new gPoint(), Radius, StartAngle, EndAngle));
-                  if (mHatchProperties != null && mHatchProperties.FillMode != HatchFillMode.None)
+                  if (mHatchProperties != null && mHatchProperties.FillMode != VdConstFill.VdFillModeNone)
                      mBoundBox.AddPoint(new gPoint());
                   this.mBoundBox.AddWidth(Math.Max(this.PenWidth, CurrentLinetypeHeight()) / 2.0);
                   this.mBoundBox.ExpandBy(Thickness);
@@ -896,7 +897,7 @@ namespace MiviTro.Professional.vdFigures
                intPoints.RemoveEqualPoints();
                return found;
             }
-            if (intersectOption == VdConstInters.VdIntNoExtend)
+            if (intersectOption == VdConstInters.VdIntOnBothOperands)
             {
                bool found = false;
                if (Globals.PointOnArc(center, Radius, StartAngle, EndAngle, start) &&
@@ -1140,7 +1141,7 @@ namespace MiviTro.Professional.vdFigures
                return render.StatusDraw;
             vdRender.DrawStatus InternalStatus;
             InternalStatus = base.Draw(render);
-            if (InternalStatus == vdRender.DrawStatus.Continue)
+            if (InternalStatus == vdRender.DrawStatus.Successed)
             {
                this.mSamplePoints = this.GetSamplePointsThis(render.CurveResolution,ThisCurveResPixelSize);
                render.PushMatrix(ECSMatrix);
@@ -1168,9 +1169,9 @@ namespace MiviTro.Professional.vdFigures
                   render.SetLineJoinRound();
                   render.DrawPLine((object)this, (gPoints)mSamplePoints, this.Thickness,
                      (
-                     (drawBoundary && HatchProperties!=null && HatchProperties.FillMode != HatchFillMode.None) ? 
+                     (drawBoundary && HatchProperties!=null && HatchProperties.FillMode != VdConstFill.VdFillModeNone) ? 
                      vdRender.PolylineFlag.DRAW_SPECIAL_LINES : 
-                     vdRender.PolylineFlag.NONE)
+                     vdRender.PolylineFlag.None)
                      );
                   render.SetLineJoinDefault();
                   InternalStatus = render.StatusDraw;
@@ -1188,7 +1189,7 @@ namespace MiviTro.Professional.vdFigures
       {
          gPoints pts = GetSamplePoints(CurveResolution, 0);
          bool hatched;
-         if (HatchProperties != null && HatchProperties.FillMode != HatchFillMode.None)
+         if (HatchProperties != null && HatchProperties.FillMode != VdConstFill.VdFillModeNone)
          {
             hatched = true;
             pts.InsertAt(0, new gPoint(0, 0, 0));
@@ -1205,7 +1206,7 @@ namespace MiviTro.Professional.vdFigures
 		public override void Serialize(Serializer serializer)
 		{
 			base.Serialize(serializer);
-			if (this.mHatchProperties != null && mHatchProperties.FillMode!=HatchFillMode.None)
+			if (this.mHatchProperties != null && mHatchProperties.FillMode!=VdConstFill.VdFillModeNone)
 				serializer.Serialize(this.mHatchProperties, "HatchProperties");
          serializer.Serialize(this.mCenter, "Center");
          serializer.Serialize(mRadius, "Radius");

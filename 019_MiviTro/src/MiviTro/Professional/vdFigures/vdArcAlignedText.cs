@@ -8,16 +8,13 @@ using MiviTro.Professional.Actions;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.PropertyList;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.vdFigures.EditorCommands;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.vdXdatas;
 using MiviTro.Render;
 using MiviTro.Serialize;
 using System.Drawing.Design;
 using System.Runtime.InteropServices;
 using MiviTro.Professional.Serialize;
-using MiviTro.Professional.vdGrViewScene;
 
 namespace MiviTro.Professional.vdFigures
 {
@@ -29,6 +26,7 @@ namespace MiviTro.Professional.vdFigures
     [ComVisibleAttribute(true), ComDefaultInterfaceAttribute(typeof(IvdArcAlignedText))]
     public class vdArcAlignedText : vdFigure , IvdArcAlignedText, IAlignToView, IvdReferenceObj, ISupportResolveReferenceObjects
     {
+        public const string classname = "vdArcAlignedText";
         #region Old_Properties
         private vdText.ExtraOverideFlags mExtraOveride=vdText.ExtraOverideFlags.None;
         private Vector mExtrusionVector;

@@ -43,6 +43,7 @@ namespace MiviTro.Professional.vdFigures
     [ComDefaultInterface(typeof(IvdAttrib))]
     public sealed class vdAttrib : vdText, IvdAttrib
     {
+        public const string classname = "vdAttrib";
         private bool mInVisibleMode;
         private string mValueString;
         private string mTagString;

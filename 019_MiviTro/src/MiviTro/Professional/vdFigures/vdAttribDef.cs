@@ -62,6 +62,7 @@ namespace MiviTro.Professional.vdFigures
     [ComDefaultInterface(typeof(IvdAttribDef))]
     public sealed class vdAttribDef : vdText, IvdAttribDef
     {
+        public const string classname = "vdAttribDef";
         private bool mInVisibleMode;
         private string mValueString;
         private string mPromptString;

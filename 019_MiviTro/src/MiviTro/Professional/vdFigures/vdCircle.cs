@@ -25,6 +25,7 @@ namespace MiviTro.Professional.vdFigures
 	[GuidAttribute(("2C407C75-0120-4B6B-90B6-E617C6746A7D"))] //The guid of the class.
 	public class vdCircle : vdCurve, IvdHatchFigure, IvdCircle, IAlignToView, IvdAsPolyline
 	{
+	    public const string classname = "vdCircle";
 
 	#region Fields
 		[IgnoreFromObjectWalker()]
@@ -258,7 +259,7 @@ namespace MiviTro.Professional.vdFigures
 			rEntities.SetUnRegisterDocument(this.Document);
 			// Only a filled circle explodes into anything. Otherwise an empty collection is
 			// returned. Undo recording is paused while the temporary entities are built.
-			if (this.HatchProperties == null || this.HatchProperties.FillMode == vdHatchProperties.VdFillMode.VdFillModeNone)
+			if (this.HatchProperties == null || this.HatchProperties.FillMode == VdConstFill.VdFillModeNone)
 				return rEntities;
 			if (this.Document!=null)
 			{
@@ -588,7 +589,7 @@ namespace MiviTro.Professional.vdFigures
 				return false;
 			vdDocument Doc = this.Document;
 			// New circles take the document's active hatch only when that hatch actually fills.
-			if (Doc.ActiveHatchProperties.FillMode != vdHatchProperties.VdFillMode.VdFillModeNone)
+			if (Doc.ActiveHatchProperties.FillMode != VdConstFill.VdFillModeNone)
 				HatchProperties = Doc.ActiveHatchProperties;
 			return true;
 		}
@@ -711,7 +712,7 @@ namespace MiviTro.Professional.vdFigures
 					}
 					// Without extending the arc, an intersection point is kept only if it falls
 					// within the arc's angle range.
-					if (intersectOption == VdConstInters.VdIntExtendThis || intersectOption == VdConstInters.VdIntExtendNone)
+					if (intersectOption == VdConstInters.VdIntExtendThis || intersectOption == VdConstInters.VdIntOnBothOperands)
 					{
 						bool ok = false;
 						if (Geometry.Globals.PointOnArc(pCir, cir.Radius, cir.StartAngle, cir.EndAngle, py1))
@@ -924,7 +925,7 @@ namespace MiviTro.Professional.vdFigures
 						{
 							render.SetLineJoinRound();
 							render.DrawPLine((object) this, mSamplePoints, Thickness,
-                                (drawBoundary && HatchProperties != null && HatchProperties.FillMode != vdHatchProperties.VdFillMode.VdFillModeNone)?vdRender.PolylineFlag.FillArea:0);
+                                (drawBoundary && HatchProperties != null && HatchProperties.FillMode != VdConstFill.VdFillModeNone)?vdRender.PolylineFlag.FillArea:0);
 							render.SetLineJoinDefault();
 							status = render.StatusDraw;
 						}
@@ -947,7 +948,7 @@ namespace MiviTro.Professional.vdFigures
 		{
 			gPoints pts = this.GetSamplePoints(CurveResolution, 0);
 			bool closed;
-			if (HatchProperties != null && HatchProperties.FillMode != vdHatchProperties.VdFillMode.VdFillModeNone)
+			if (HatchProperties != null && HatchProperties.FillMode != VdConstFill.VdFillModeNone)
 			{
 				closed = true;
 				if (!pts.IsClosed())
@@ -967,7 +968,7 @@ namespace MiviTro.Professional.vdFigures
 			// An unfilled hatch is not saved, so it loads back as null. The flags are saved only
 			// when they differ from their defaults.
 			if (mHatchProperties != null &&
-				mHatchProperties.FillMode != vdHatchProperties.VdFillMode.VdFillModeNone)
+				mHatchProperties.FillMode != VdConstFill.VdFillModeNone)
 				serializer.Serialize(mHatchProperties, "HatchProperties");
 			serializer.Serialize(mCenter, "Center");
 			serializer.Serialize(mRadius, "Radius");

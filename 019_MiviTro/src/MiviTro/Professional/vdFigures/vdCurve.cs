@@ -1,4 +1,4 @@
-namespace MiviTro.Professional.vdFigures
+﻿namespace MiviTro.Professional.vdFigures
 {
     using System;
     using System.Collections.Generic;
@@ -677,9 +677,9 @@ namespace MiviTro.Professional.vdFigures
                 }
                 double maxd = -1;
                 gPoint chpoint = null;
-                foreach (gPoint pt in Pts)
+                foreach (gPoint cpt in Pts)
                 {
-                    Vector vpt = Vector.CreateExtrusion(tpoint, pt);
+                    Vector vpt = Vector.CreateExtrusion(tpoint, cpt);
                     bool condition;
                     if ((this is vdArc) || PolyTest)
                     {
@@ -693,13 +693,13 @@ namespace MiviTro.Professional.vdFigures
                     }
                     if (condition)
                     {
-                        double dt = tpoint.Distance3D(pt);
+                        double dt = tpoint.Distance3D(cpt);
                         // Among valid candidates the one nearest the chosen end wins, so extension
                         // stops at the first boundary reached.
                         if (maxd < 0 || dt < maxd)
                         {
                             maxd = dt;
-                            chpoint = pt;
+                            chpoint = cpt;
                         }
                     }
                 }
@@ -984,9 +984,9 @@ namespace MiviTro.Professional.vdFigures
                             }
                             if (bint)
                             {
-                                foreach (gPoint pt in pts)
+                                foreach (gPoint ipt in pts)
                                 {
-                                    double pt2 = getParamAtPoint(pt);
+                                    double pt2 = getParamAtPoint(ipt);
                                     parr.Add(pt2);
                                 }
                             }
@@ -1249,7 +1249,7 @@ namespace MiviTro.Professional.vdFigures
         /// <param name="IsInECS">Defines real point or Entity Coordinate System (ECS) point.</param>
         /// <returns>Returns true if the input point lies onto current object, or False otherwise.</returns>
         /// <include file='gPoint.xmlinc' path='gPoint/code[@name="ECSPoint"]/example[@name="c#"]/*' />
-        public virtual bool PointOnCurve(gPoint pt, bool IsInECS)
+        public virtual bool PointOnCurve(gPoint pt, bool IsInECS = false)
         {
             return (false);
         }
@@ -1492,7 +1492,7 @@ namespace MiviTro.Professional.vdFigures
         /// Caches the first result; later calls return it whatever resolution or pixel size they
         /// pass, until InternalUpdate clears the cache.
         /// </summary>
-        internal gPoints GetSamplePointsThis(int CurveResolution, double PixelSize)
+        internal gPoints GetSamplePointsThis(int CurveResolution = 0, double PixelSize = 0.0)
         {
             if (mSamplePoints == null)
             {
@@ -1506,7 +1506,7 @@ namespace MiviTro.Professional.vdFigures
         /// <param name="CurveResolution">The sample points of the entity</param>
         /// <param name="PixelSize">The pixel size for lod</param>
         /// <returns>Return the sample points of this entity</returns>
-        public virtual gPoints GetSamplePoints(int CurveResolution, double PixelSize)
+        public virtual gPoints GetSamplePoints(int CurveResolution = 0, double PixelSize = 0.0)
         {
             return null;
         }

@@ -26,6 +26,7 @@ namespace MiviTro.Professional.vdFigures
 	[Guid("40395CDE-9C5E-4653-BBCA-D9A08B0CC467")]
 	public sealed class vdDimension : vdFigure, IvdDimension, IvdReferenceObj, ISupportResolveReferenceObjects
 	{
+	    public const string classname = "vdDimension";
 
 		/// <summary>
 		/// A set of flags that can be combined and work on some vdDimension's properties, with no need of creating a
@@ -2028,7 +2029,7 @@ namespace MiviTro.Professional.vdFigures
                         // the text would snap back.
                         if (this.UsingDefaultTextPosition) this.UsingDefaultTextPosition = false;
 						this.TextPosition = gps[0];					
-						if (this.TextMovement == VdConstDimTextMovement.MoveTextAndDimension)
+						if (this.TextMovement == VdConstDimTextMovement.KeepDimLineWithText)
 						{	
                             s2Fixed = true;
 							// Diameter: the line and text are rotated about the midpoint of
@@ -2931,7 +2932,7 @@ namespace MiviTro.Professional.vdFigures
 			bool freeTextPosition = false;
 			// When the text drags the dimension, the text is snapped onto the dimension line, at
 			// the nearest point to where it was placed.
-			if (!UsingDefaultTextPosition && this.TextMovement == VdConstDimTextMovement.MoveTextAndDimension)
+			if (!UsingDefaultTextPosition && this.TextMovement == VdConstDimTextMovement.KeepDimLineWithText)
 			{
 				gPoint intPoint = Globals.LineNearestTo(masterP1,masterP2,textPosition,false);
 				if (intPoint != null)
@@ -3049,7 +3050,7 @@ namespace MiviTro.Professional.vdFigures
 			if (!this.LineIsInvisible && !this.UsingDefaultTextPosition)
 			{
 				//check if we need leaders
-				if (this.TextMovement == VdConstDimTextMovement.MoveTextAndDimension)
+				if (this.TextMovement == VdConstDimTextMovement.KeepDimLineWithText)
 				{
 					//pretty durty trick for right and left(thins with diff angle but ussualy outside (textPosition<masterP1 or textPosition>masterP2))
 					if ((textPosition.x > masterP2.x && textPosition.x > masterP1.x)||

@@ -3,7 +3,6 @@ using System.ComponentModel;
 using System.Drawing;
 using MiviTro.Geometry;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.ConstObjects;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
@@ -33,6 +32,7 @@ namespace MiviTro.Professional.vdFigures
     [Guid("F41A0D68-5850-44D4-8803-A5586E5CB477")]
     public class vdEllipse : vdCurve, IvdHatchFigure, IvdEllipse
     {
+        public const string classname = "vdEllipse";
         [IgnoreFromObjectWalker]
         private vdHatchProperties mHatchProperties = null;
 
@@ -120,7 +120,7 @@ namespace MiviTro.Professional.vdFigures
                             // A filled shape is a sector that reaches the centre, so the origin is
                             // added. Without it, a partial filled ellipse would get a box that
                             // cuts through its fill.
-                            if (this.mHatchProperties != null && this.mHatchProperties.FillMode != hatchthefillmode.NORMAL)
+                            if (this.mHatchProperties != null && this.mHatchProperties.FillMode != VdConstFill.VdFillModeNone)
                             {
                                 mBoundBox.AddPoint((new gPoint()));
                             }
@@ -387,7 +387,7 @@ namespace MiviTro.Professional.vdFigures
             EntsColl.SetUnRegisterDocument(this.Document);
             // Only a filled ellipse produces entities. An unfilled one returns an empty
             // collection.
-            if (this.HatchProperties == null || this.HatchProperties.FillMode == hatchthefillmode.NORMAL)
+            if (this.HatchProperties == null || this.HatchProperties.FillMode == VdConstFill.VdFillModeNone)
             {
                 return EntsColl;
             }
@@ -1331,7 +1331,7 @@ namespace MiviTro.Professional.vdFigures
                 return false;
             }
             // New ellipses take the document's active fill, but only when that fill is not NORMAL.
-            if (Document.ActiveHatchProperties.FillMode != hatchthefillmode.NORMAL)
+            if (Document.ActiveHatchProperties.FillMode != VdConstFill.VdFillModeNone)
             {
                 HatchProperties = Document.ActiveHatchProperties;
             }
@@ -1561,7 +1561,7 @@ namespace MiviTro.Professional.vdFigures
                     return render.StatusDraw;
                 }
                 vdRender.DrawStatus drawStatus = base.Draw(render);
-                if (drawStatus == vdRender.DrawStatus.Draw)
+                if (drawStatus == vdRender.DrawStatus.Successed)
                 {
                     mSamplePoints = GetSamplePointsThis(render.CurveResolution, cpSize);
                     render.PushMatrix(ECSMatrix);
@@ -1593,7 +1593,7 @@ namespace MiviTro.Professional.vdFigures
                         render.SetLineJoinRound();
                         // When a fill is present and the boundary is drawn, the polyline ends are
                         // skipped.
-                        render.DrawPLine(this, mSamplePoints, Thickness, bDrawBoundary && HatchProperties != null && HatchProperties.FillMode != hatchthefillmode.NORMAL ? vdRender.PolylineFlag.SKIPPOLYLINEENDS : vdRender.PolylineFlag.NONE);
+                        render.DrawPLine(this, mSamplePoints, Thickness, bDrawBoundary && HatchProperties != null && HatchProperties.FillMode != VdConstFill.VdFillModeNone ? vdRender.PolylineFlag.SKIPPOLYLINEENDS : vdRender.PolylineFlag.None);
                         render.SetLineJoinDefault();
                         drawStatus = render.StatusDraw;
                      }
@@ -1706,9 +1706,9 @@ namespace MiviTro.Professional.vdFigures
                 {
                     intersectOption = VdConstInters.VdIntExtendThis;
                 }
-                vdOsnapPoints.globalFlags = vdOsnapPoints.globalFlags | vdOsnapPoints.GlobalFlags.IgnoreHatches;
+                vdOsnapPoints.globalFlags = vdOsnapPoints.globalFlags | 2;
                 bool r = pEntity.IntersectWith(this, intersectOption, intPoints);
-                vdOsnapPoints.globalFlags = vdOsnapPoints.globalFlags ^ vdOsnapPoints.GlobalFlags.IgnoreHatches;
+                vdOsnapPoints.globalFlags = vdOsnapPoints.globalFlags ^ 2;
                 return r;
             }
         }
@@ -1734,7 +1734,7 @@ namespace MiviTro.Professional.vdFigures
         /// <param name="SegCount">This parameter is used for primaries having  multiple line segments, eg vdPolyline <see cref="vdPolyline"/>.</param>
         public override bool getOsnapPoints(gGeom.Matrix object2viewcs, gGeom.OsnapMode mode, gGeom.gPoint pickPoi, gGeom.gPoint LastPoi, int SegCount, gGeom.OsnapPoints osnaps)
         {
-            if (mode == gGeom.OsnapMode.None)
+            if (mode == gGeom.OsnapMode.NONE)
             {
                 return false;
             }
@@ -1880,7 +1880,7 @@ namespace MiviTro.Professional.vdFigures
             gPoints pts = GetSamplePoints(CurveResolution, 0.0);
             bool IsFilled = false;
             // A filled ellipse is meshed from a closed outline, so the cap faces can be built.
-            if (this.HatchProperties != null && this.HatchProperties.FillMode != hatchthefillmode.NORMAL)
+            if (this.HatchProperties != null && this.HatchProperties.FillMode != VdConstFill.VdFillModeNone)
             {
                 IsFilled = true;
                 if (!pts.IsClosed())
@@ -1901,7 +1901,7 @@ namespace MiviTro.Professional.vdFigures
             base.Serialize(serializer);
             // Hatch properties are written only when they fill. An unfilled hatch is not saved and
             // loads back as null.
-            if (mHatchProperties != null && this.mHatchProperties.FillMode != hatchthefillmode.NORMAL)
+            if (mHatchProperties != null && this.mHatchProperties.FillMode != VdConstFill.VdFillModeNone)
                 serializer.Serialize(this.mHatchProperties, "HatchProperties");
             serializer.Serialize(this.mCenter, "Center");
             serializer.Serialize(this.mMajorAxis, "MajorLength");

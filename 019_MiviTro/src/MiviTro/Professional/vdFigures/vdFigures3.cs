@@ -18,6 +18,7 @@ namespace MiviTro.Professional.vdFigures
 	/// </summary>
 	internal class vdCurveAlignedText : vdText, IvdReferenceObj, ISupportResolveReferenceObjects
 	{
+	    public const string classname = "vdCurveAlignedText";
 		private vdCurve mReferenceObj = null;
 		private int connections = 0;
 		private vdArray<vdText> mtexts = null;
@@ -459,12 +460,12 @@ namespace MiviTro.Professional.vdFigures
 					return render.StatusDraw;
 
 				MiviTro.Render.vdRender.DrawStatus prestatus =this.PrepareBeforeDraw(render);
-				if (prestatus == DrawStatus.UnknownBreak)
+				if (prestatus == vdRender.DrawStatus.Successed)
 				{
 					foreach(vdText t in texts) 
 					{
 						prestatus = t.Draw(render);
-						if (prestatus == DrawStatus.Break) break;
+						if (prestatus == vdRender.DrawStatus.Break) break;
 					}
 				}
 				this.AfterDraw(render);
@@ -555,6 +556,7 @@ namespace MiviTro.Professional.vdFigures
 	[GuidAttribute("68C4DDA8-9CE8-49E7-B629-40C0A85AE4FE")]
 	public class vd3DFace : vdFigure, Ivd3DFace
 	{
+	    public const string classname = "vd3DFace";
 		#region Constructors
 		/// <summary>
 		/// Constructor.
@@ -729,7 +731,7 @@ namespace MiviTro.Professional.vdFigures
 		/// <returns>True if found</returns>
 		public override bool getOsnapPoints(Matrix object2viewcs, OsnapMode mode, gPoint pickPoi, gPoint LastPoi, int SegCount, OsnapPoints osnaps) 
 		{
-			if (mode == OsnapMode.None) 
+			if (mode == OsnapMode.NONE) 
 			{
 				return false;
 			}
@@ -1008,8 +1010,8 @@ namespace MiviTro.Professional.vdFigures
 			{
 				if(this.ListStart(render))
 					return render.StatusDraw;
-				DrawStatus res=base.Draw (render);
-				if (res==DrawStatus.UnknownBreak)
+				vdRender.DrawStatus res=base.Draw (render);
+				if (res==vdRender.DrawStatus.Successed)
 				{
 					// Each set bit in EdgeVisibility hides one edge: bit 1 hides the edge from
 					// vertex 0 to 1, bit 2 the edge from 1 to 2, bit 4 the edge from 2 to 3, and

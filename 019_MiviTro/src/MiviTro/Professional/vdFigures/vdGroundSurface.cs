@@ -22,6 +22,7 @@ namespace MiviTro.Professional.vdFigures
 	[Guid("43D631F7-389A-480D-B760-D359BF450C32")]
 	public sealed class vdGroundSurface : vdFigure, IvdGroundSurface, ISupportdMappedImages, ISupportSmoothAngle, ISupportGradientColors, ISectionClipCoverFacesColor, IvdToMesh
 	{
+	    public const string classname = "vdGroundSurface";
 		[Flags]
 		[ComVisible(true)]
 		[TypeConverter(typeof(EnumTypeConverter))]
@@ -541,7 +542,7 @@ namespace MiviTro.Professional.vdFigures
 			// triangles. Each face lists 1-based indices i, i+1, i+2 and repeats the first, so the
 			// face has four corners, then ends with -1.
 			int i = 1;
-			foreach (var t in Triangles)
+			foreach (gTriangle t in Triangles)
 			{
 				mTempPolyFace.VertexList.Add(t.P1);
 				mTempPolyFace.VertexList.Add(t.P2);
@@ -1173,7 +1174,7 @@ namespace MiviTro.Professional.vdFigures
 
 				result = base.Draw(render);
 
-				if (result == DrawStatus.OK)
+				if (result == DrawStatus.Successed)
 				{
 				if ((DispMode & DisplayMode.Triangle) == DisplayMode.Triangle)
 				{

@@ -18,6 +18,7 @@ namespace MiviTro.Professional.vdFigures
     [ComVisible(true), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(IvdHelix)), GuidAttribute("EC0AD50E-6906-4313-A81C-E00EB829965C")]
     public class vdHelix : vdCurve, IvdHelix
     {
+        public const string classname = "vdHelix";
         /// <summary>
         /// Initializes a new vdHelix object associated with a document.
         /// </summary>
@@ -393,7 +394,7 @@ namespace MiviTro.Professional.vdFigures
         /// Get a collection with 3D points that approximate this vdHelix object.
         /// </summary>
         /// <returns>gPoints.</returns> 
-        public override gPoints GetSamplePoints(int curveResolution, double pixelSize)
+        public override gPoints GetSamplePoints(int curveResolution = 0, double pixelSize = 0.0)
         {
             gPoints _samplePoints = new gPoints();
             // There are three cases. A resolution with a zero pixel size gives segments per turn
@@ -568,7 +569,7 @@ namespace MiviTro.Professional.vdFigures
                 if (ListStart(render))
                     return render.StatusDraw;
                 vdRender.DrawStatus _status = base.Draw(render);
-                if (_status == vdRender.DrawStatus.Sucess)
+                if (_status == vdRender.DrawStatus.Successed)
                 {
                     mSamplePoints = GetSamplePointsThis(render.CurveResolution, render.CurveResPixelSize);
                     // With fewer than two samples there is nothing to draw, and the status from

@@ -32,6 +32,7 @@ namespace MiviTro.Professional.vdFigures
     [ComVisible(true)]
     public class vdImage : vdRect, MiviTro.Render.IvdImageBind, IvdImage
     {
+        public const string classname = "vdImage";
         /// <summary>
         /// Initiates a new instance of vdImage class
         /// </summary>
@@ -473,9 +474,9 @@ namespace MiviTro.Professional.vdFigures
                 clp = clp.Clone(false, area > 0) as gPoints;
                 var arr = new vdArray<gPoints>(clp, GetSamplePointsThis(0, 0));
                 mClipPoints = PolygonClipper.getCountours(PolygonClipper.getCountoursPolygonObject(arr,
-                    new vdArray<GpcWrapper.ClippingOperation>(
-                    GpcWrapper.ClippingOperation.Intersection,
-                    GpcWrapper.ClippingOperation.Intersection)),
+                    new vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation>(
+                    MiviTro.Geometry.GpcWrapper.ClippingOperation.Intersection,
+                    MiviTro.Geometry.GpcWrapper.ClippingOperation.Intersection)),
                     arr);
                 // If the intersection returns nothing, the code falls back to the full rectangle
                 // so that drawing and bounds always have at least one contour.
@@ -519,7 +520,7 @@ namespace MiviTro.Professional.vdFigures
                 if (ListStart(render))
                     return render.StatusDraw;
                 vdRender.DrawStatus res = PrepareBeforeDraw(render);
-                if (res == vdRender.DrawStatus.SuccesfullDraw)
+                if (res == vdRender.DrawStatus.Successed)
                 {
                     render.PushMatrix(ECSMatrix);
                     foreach (var points in getclippoints())
@@ -545,7 +546,7 @@ namespace MiviTro.Professional.vdFigures
                                     if ((Display & VdConstImg.VdImageApplyClip) != 0 && ClipBoundary.Count > 1)
                                     {
                                         //apply pre clip
-                                        render.PushClipPerigram(render.CurrentMatrix, points, GpcWrapper.ClippingOperation.Intersection);
+                                        render.PushClipPerigram(render.CurrentMatrix, points, MiviTro.Geometry.GpcWrapper.ClippingOperation.Intersection);
                                         clip = true;
                                     }
                                     // A polygon image draw is used only when clipping is applied
@@ -585,7 +586,7 @@ namespace MiviTro.Professional.vdFigures
                             }
                             // VdImageNone always draws the border, even though the NoBorder flag
                             // test alone would not.
-                            if ((Display & VdConstImg.VdImageNoBorder) == 0 || Display == VdConstImg.VdImageNone)
+                            if ((Display & VdConstImg.VdImageNoBorder) == 0 || Display == VdConstImg.VdImageShowRect)
                                 render.DrawPLine(this, points, Thickness);
                         }
                     }

@@ -1,8 +1,6 @@
 using System;
 using System.Drawing.Design;
-using MiviTro.Errors;
 using MiviTro.Geometry;
-using MiviTro.Professional.ActionWindows;
 using MiviTro.Professional.Actions;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdCollections;
@@ -31,6 +29,7 @@ namespace MiviTro.Professional.vdFigures
     [System.Runtime.InteropServices.ComDefaultInterface(typeof(MiviTro.Professional.vdFigures.IvdInfinityLine))]
     public class vdInfinityLine : vdCurve, IvdInfinityLine
     {
+        public const string classname = "vdInfinityLine";
         /// <summary>
         /// Infinity Line types system.
         /// </summary>
@@ -674,7 +673,7 @@ namespace MiviTro.Professional.vdFigures
             lock (this)
             {
                 vdRender.DrawStatus res = base.Draw(render);
-                if (res == vdRender.DrawStatus.dsSuccess)
+                if (res == vdRender.DrawStatus.Successed)
                 {
                     render.DrawInfinityLine(this, BasePoint, Direction, mInfinityType == InfinityTypes.Ray);
                 }

@@ -24,6 +24,7 @@ namespace MiviTro.Professional.vdFigures
     [ComVisible(true)]
     public sealed class vdInsert : vdFigure, IvdInsert, IAlignToView, IvdReferenceObj, ISupportResolveReferenceObjects
     {
+        public const string classname = "vdInsert";
         #region Constractors
 
         /// <summary>
@@ -732,7 +733,7 @@ namespace MiviTro.Professional.vdFigures
         /// </summary> 
         public override bool getOsnapPoints(Matrix object2viewcs, OsnapMode mode, gPoint pickPoi, gPoint LastPoi, int SegCount, OsnapPoints osnaps)
         {
-            if (mode == OsnapMode.None) return false;
+            if (mode == OsnapMode.NONE) return false;
             int count = osnaps.Count;
             if (mode == OsnapMode.INS)
             {
@@ -1035,9 +1036,9 @@ namespace MiviTro.Professional.vdFigures
             {
                 this.Attributes.AddItem(vdattrib.Clone(thisdocument) as vdAttrib);
             }
-            // The clip boundary is shared only for dynamic objects, so a normal copy does not pick
+            // The clip boundary is shared only for dynamic objects (the clones an action previews), so a normal copy does not pick
             // up the source's clip curve.
-            if (PrimaryFlag == (byte)vdPrimaryFlag.FlagDynamic) this.ClipBoundary = _insert.ClipBoundary;
+            if (PrimaryFlag == vdPrimary.CloneFlagActionMirror) this.ClipBoundary = _insert.ClipBoundary;
         }
         #endregion
 

@@ -29,6 +29,7 @@ namespace MiviTro.Professional.vdFigures
      Guid("4F3271D3-CE6D-4540-A02F-F8DE4B0D7A89")]
     public sealed class vdLeader : vdFigure, IvdLeader, IvdReferenceObj, ISupportResolveReferenceObjects
     {
+        public const string classname = "vdLeader";
         /// <summary>
         /// These flags mark which style values come from the leader's own custom style instead of
         /// the shared Style.
@@ -803,7 +804,7 @@ namespace MiviTro.Professional.vdFigures
                 if (LeaderMText != null)
                     angle = LeaderMText.Rotation;
                 gPoint pt = mat.Transform(mGipPoints.Last());
-                if (LeaderMText.HorJustify == VdConstHorJust.Left)
+                if (LeaderMText.HorJustify == VdConstHorJust.VdTextHorLeft)
                     pt = pt.Polar(angle, ArrowSize * ScaleOverall);
                 else
                     pt = pt.Polar(angle + Math.PI, ArrowSize * ScaleOverall);
@@ -984,7 +985,7 @@ namespace MiviTro.Professional.vdFigures
                 pl.StartTangent = new Vector(myVertexes[0], myVertexes[1]);
                 if (LeaderMText != null)
                 {
-                    if (LeaderMText.HorJustify == VdConstHorJust.Left)
+                    if (LeaderMText.HorJustify == VdConstHorJust.VdTextHorLeft)
                         pl.EndTangent = v;
                     else
                         pl.EndTangent = v * -1;
@@ -1008,7 +1009,7 @@ namespace MiviTro.Professional.vdFigures
                 // A final stub of length ArrowSize*ScaleOverall is added toward the text. For
                 // example, 0.18*2 gives 0.36 along angle for left-justified text, or backwards for
                 // other justifications.
-                if (LeaderMText.HorJustify == VdConstHorJust.Left)
+                if (LeaderMText.HorJustify == VdConstHorJust.VdTextHorLeft)
                     myVertexes.Add(new Vertex(myVertexes.Last().Polar(angle, ArrowSize * ScaleOverall)));
                 else
                     myVertexes.Add(new Vertex(myVertexes.Last().Polar(angle + Math.PI, ArrowSize * ScaleOverall)));
@@ -1021,7 +1022,7 @@ namespace MiviTro.Professional.vdFigures
                     if (myVertexes.Count > 2 && LeaderMText != null)
                     {
                         double width = LeaderMText.BoundingBox.Width;
-                        if (LeaderMText.HorJustify == VdConstHorJust.Left)
+                        if (LeaderMText.HorJustify == VdConstHorJust.VdTextHorLeft)
                             myVertexes[myVertexes.Count - 1] = new Vertex(myVertexes[myVertexes.Count - 1].Polar(angle, width + TextOffset));
                         else
                             myVertexes[myVertexes.Count - 1] = new Vertex(myVertexes[myVertexes.Count - 1].Polar(angle, -(width + TextOffset)));
@@ -1042,7 +1043,7 @@ namespace MiviTro.Professional.vdFigures
                     double InvAreaFactor = 0;
                     if (LeaderMText != null)
                     {
-                        if (LeaderMText.HorJustify == VdConstHorJust.Left)
+                        if (LeaderMText.HorJustify == VdConstHorJust.VdTextHorLeft)
                             InvAreaFactor += width + TextOffset;
                         else
                             InvAreaFactor -= width + TextOffset;

@@ -6,13 +6,11 @@ using System.Windows.Forms;
 
 using MiviTro.Geometry;
 using MiviTro.Serialize;
-using MiviTro.PropertyList;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Render;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.ComponentModel;
 using System.Runtime.InteropServices;
 
 
@@ -46,6 +44,7 @@ namespace MiviTro.Professional.vdFigures
     [ComVisible(true)]
     public sealed class vdLight : vdFigure, IRenderingLight, IvdLight
     {
+        public const string classname = "vdLight";
         /// <summary>
         /// Gets the current intensity of the light
         /// </summary>
@@ -960,7 +959,7 @@ namespace MiviTro.Professional.vdFigures
 
                 vdRender.DrawStatus err = base.Draw(render);
 
-                if (err == vdRender.DrawStatus.OK)
+                if (err == vdRender.DrawStatus.Successed)
                 {
                     // A disabled light is drawn at half alpha (127 instead of 255) so that it
                     // stays visible but looks dimmed.
@@ -983,7 +982,7 @@ namespace MiviTro.Professional.vdFigures
         /// </summary>
         public override string ToString()
         {
-            return vdSerialize.GlobalizedDictionary.Dictionary[GetType().Name] + " " + Name;
+            return MiviTro.Serialize.GlobalizedDictionary.Dictionary[GetType().Name] + " " + Name;
         }
 
         #region Serialization

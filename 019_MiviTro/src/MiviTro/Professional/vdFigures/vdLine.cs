@@ -9,7 +9,6 @@ using System.Drawing;
 using System.Drawing.Design;
 using System.ComponentModel;
 using MiviTro.Professional.PropertyList;
-using MiviTro.Professional.TextFormat;
 using MiviTro.Serialize;
 using MiviTro.Actions;
 using MiviTro.Geometry;
@@ -19,8 +18,6 @@ using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.vdPrimaryCollection;
-using MiviTro.Entities;
 using MiviTro.Generics;
 
 using MiviTro.Render;
@@ -40,8 +37,9 @@ namespace MiviTro.Professional.vdFigures
     [ComDefaultInterface(typeof(IvdLine))]
     [ComVisible(true)]
     [Guid("F42A0639-709A-453B-AE4C-A79F35D99A43")]
-    public class vdLine : vdCurve, IvdLine
+    public class vdLine : vdCurve, IvdLine, ISegment
     {
+        public const string classname = "vdLine";
         private gPoint mStartPoint;
         private gPoint mEndPoint;
         /// <summary>
@@ -662,7 +660,7 @@ namespace MiviTro.Professional.vdFigures
                     }
                     else return false;
                 }
-                else if (intersectOption == VdConstInters.VdIntNoExtend)
+                else if (intersectOption == VdConstInters.VdIntOnBothOperands)
                 {
                     if (Globals.PointOnLine3d(thatline.StartPoint, thatline.EndPoint, intPoint) &&
                         Globals.PointOnLine3d(this.StartPoint, this.EndPoint, intPoint))
@@ -738,7 +736,7 @@ namespace MiviTro.Professional.vdFigures
 
                     }
                     else if (intersectOption == VdConstInters.VdIntExtendArg ||
-                        intersectOption == VdConstInters.VdIntNoExtend)
+                        intersectOption == VdConstInters.VdIntOnBothOperands)
                     {
                         if (Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS1))
                         {
@@ -811,7 +809,7 @@ namespace MiviTro.Professional.vdFigures
                         intPoints.RemoveEqualPoints();
                         return ptIsInside;
                     }
-                    else if (intersectOption == VdConstInters.VdIntNoExtend)
+                    else if (intersectOption == VdConstInters.VdIntOnBothOperands)
                     {
                         if (Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS1) && Globals.PointOnArc(center, arc.Radius, arc.StartAngle, arc.EndAngle, pt1))
                         {
@@ -889,7 +887,7 @@ namespace MiviTro.Professional.vdFigures
                         intPoints.RemoveEqualPoints();
                         return ptIsInside;
                     }
-                    else if (intersectOption == VdConstInters.VdIntNoExtend)
+                    else if (intersectOption == VdConstInters.VdIntOnBothOperands)
                     {
                         if (Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS1) &&
                             Globals.PointOnEllipticArc(el.MajorLength, el.MinorLength, el.StartAngle, el.EndAngle, pt1))
@@ -1107,7 +1105,7 @@ namespace MiviTro.Professional.vdFigures
         /// <returns>True if success otherwise false.</returns>
         public override bool getOsnapPoints(Matrix object2viewcs, OsnapMode mode, gPoint pickPoi, gPoint LastPoi, int SegCount, OsnapPoints osnaps)
         {
-            if (mode == OsnapMode.OFF) return false;
+            if (mode == OsnapMode.NONE) return false;
             int spoints = osnaps.Count;
             switch (mode)
             {
@@ -1334,7 +1332,7 @@ namespace MiviTro.Professional.vdFigures
             {
                 if (ListStart(render)) return render.StatusDraw;
                 vdRender.DrawStatus res = base.Draw(render);
-                if (res == vdRender.DrawStatus.Succeeded)
+                if (res == vdRender.DrawStatus.Successed)
                 {
                     // A flat line in the default plane with no thickness is drawn as one plain
                     // segment. Any other line is drawn as a polyline with thickness, under its ECS
@@ -1396,7 +1394,7 @@ namespace MiviTro.Professional.vdFigures
             if (Globals.IntersectionLL3D(line1.StartPoint, line1.EndPoint, line2.StartPoint, line2.EndPoint, intersection) == 0) return false;
             gPoint newStart = null;
             gPoint newEnd = null;
-            if (Method == vdDocument.ChamferMethodEnum.DistanceBetween)
+            if (Method == vdDocument.ChamferMethodEnum.Distance)
             {
                 gPoint l1s, l1e;
                 l1s = line1.StartPoint; l1e = line1.EndPoint;

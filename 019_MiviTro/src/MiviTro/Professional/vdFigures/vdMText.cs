@@ -7,16 +7,13 @@ using MiviTro.Actions;
 using MiviTro.Generics;
 using MiviTro.Geometry;
 using MiviTro.Professional.Actions;
-using MiviTro.Professional.Actions.Actions;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.PropertyList;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.vdTables;
 using MiviTro.Render;
 using MiviTro.Serialize;
-using Activator = MiviTro.Serialize.Activator;
 
 namespace MiviTro.Professional.vdFigures
 {
@@ -26,6 +23,7 @@ namespace MiviTro.Professional.vdFigures
         [Guid("56CB5CFD-2CCB-4302-B969-1D3D6A4E25DD")]
         public sealed class vdMText : vdFigure, IvdMText, IAlignToView, IvdTextCommon
         {
+            public const string classname = "vdMText";
             private class Command
             {
                 public double Valuedouble;
@@ -4021,7 +4019,7 @@ namespace MiviTro.Professional.vdFigures
 
             public override bool getOsnapPoints(Matrix object2viewcs, OsnapMode mode, gPoint pickPoi, gPoint LastPoi, int SegCount, OsnapPoints osnaps)
             {
-                if (mode == OsnapMode.None)
+                if (mode == OsnapMode.NONE)
                 {
                     return false;
                 }

@@ -23,6 +23,7 @@ namespace MiviTro.Professional.vdFigures
     [ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(IvdMultiline))]
     public class vdMultiline : vdCurve, IvdMultiline
     {
+        public const string classname = "vdMultiline";
         /// <summary>
         /// Creates a vdMultiline object and applies the defaults of the passed document
         /// </summary>
@@ -678,7 +679,7 @@ namespace MiviTro.Professional.vdFigures
         /// <returns>Returns true if any osnap point was added</returns>
         public override bool getOsnapPoints(Matrix object2viewcs, OsnapMode mode, gPoint pickPoi, gPoint LastPoi, int SegCount, OsnapPoints osnaps)
         {
-            if (mode == OsnapMode.Non)
+            if (mode == OsnapMode.NONE)
                 return false;
             int OldCount = osnaps.Count;
             if (SegCount < 0 || SegCount > (mMaxSegment))
@@ -1710,7 +1711,7 @@ namespace MiviTro.Professional.vdFigures
                 if (this.ListStart(render)) return render.StatusDraw;
                 //end
                 vdRender.DrawStatus returnValue = base.Draw(render);//this will draw the entity (not the contained in entities) if the status is the following
-                if (returnValue == MiviTro.Render.vdRender.DrawStatus.sucess)
+                if (returnValue == MiviTro.Render.vdRender.DrawStatus.Successed)
                 {
                     mSamplePoints = GetSamplePointsThis(render.CurveResolution,render.CurveResPixelSize);
 

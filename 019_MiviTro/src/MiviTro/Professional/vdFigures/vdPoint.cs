@@ -19,6 +19,7 @@ namespace MiviTro.Professional.vdFigures
     /// </summary>
     public sealed class vdTab : IVDSerialise
     {
+        public const string classname = "vdTab";
         #region local field
         double mLength = 0;
         #endregion
@@ -94,7 +95,8 @@ namespace MiviTro.Professional.vdFigures
     [ClassInterface(ClassInterfaceType.None)]
     [ComDefaultInterface(typeof(IvdPoint))]
     public class vdPoint : vdFigure, IvdPoint
-    { 
+    {
+        public const string classname = "vdPoint"; 
         #region Local Fields
         MiviTro.Geometry.Vector mExtrusionVector;
         MiviTro.Geometry.gPoint mInsertionPoint;
@@ -350,7 +352,7 @@ namespace MiviTro.Professional.vdFigures
         /// </summary>
         public override bool getOsnapPoints(MiviTro.Geometry.Matrix object2viewcs, MiviTro.Geometry.OsnapMode mode, MiviTro.Geometry.gPoint pickPoi, MiviTro.Geometry.gPoint LastPoi, int SegCount, MiviTro.Geometry.OsnapPoints  osnaps)
         {
-            if (mode == MiviTro.Geometry.OsnapMode.None)
+            if (mode == MiviTro.Geometry.OsnapMode.NONE)
                 return false;
             int iCount = osnaps.Count;
             // Only NODE snapping is offered. It snaps to the unit-space origin, which ECSMatrix
@@ -739,7 +741,7 @@ namespace MiviTro.Professional.vdFigures
         {
             // Only the circle depends on curve resolution through its sample points. The other
             // shapes have fixed vertices and need no rebuild.
-            if (Document != null && (Document.PointStyleMode & MiviTro.Professional.Constants.vdDocument.PointStyle.CircularFill) != 0)
+            if (Document != null && (Document.PointStyleMode & vdDocument.PointStyle.CircularFill) != 0)
                 Update();
         }
         #endregion

@@ -11,12 +11,11 @@ using MiviTro.Professional.Utilities;
 using System.Runtime.InteropServices;
 using MiviTro.Actions;
 using MiviTro.WinMessages;
-using MiviTro.Advanced.Render;
 using static MiviTro.Render.vdgl;
 using static MiviTro.Render.vdglTypes;
 using System.Drawing;
-using MiviTro.Render.OpenGL;
 using static MiviTro.Render.OpenGL.OpenGLImports;
+using Primitives = MiviTro.Render.OpenGL.OpenGLImports.Primitives;
 
 namespace MiviTro.Professional.vdFigures
 {
@@ -25,10 +24,11 @@ namespace MiviTro.Professional.vdFigures
     /// </summary>
     [System.Runtime.InteropServices.ComVisible(true)]
     [System.Runtime.InteropServices.ClassInterface(ClassInterfaceType.None)]
-    [ComDefaultInterface(typeof(MiviTro.Professional.ComponentModel.IvdPointCloud))]
+    [ComDefaultInterface(typeof(IvdPointCloud))]
     [Guid("0EE59317-C4A7-49D7-AB78-CBEB6A5BE88A")]
-    public class vdPointCloud : vdFigure, MiviTro.Professional.ComponentModel.IvdPointCloud
+    public class vdPointCloud : vdFigure, IvdPointCloud
     {
+        public const string classname = "vdPointCloud";
         private gPoints mPoints;
         private Int32Array mColors;
         internal Int32UniqueArray mDrawIndexes;
@@ -357,7 +357,7 @@ namespace MiviTro.Professional.vdFigures
         {
             lock (this)
             {
-                if (render.Display == vdRender.DisplayOption.Normal && !render.IsDrawEdgeOn)
+                if (render.Display == vdRender.DisplayMode.SCREEN && !render.IsDrawEdgeOn)
                 {
                     if (render.RenderMode == vdRender.Mode.Hide || render.RenderMode == vdRender.Mode.RenderOn || render.RenderMode == vdRender.Mode.ShadeOn)
                         return render.StatusDraw;
@@ -598,7 +598,7 @@ namespace MiviTro.Professional.vdFigures
             {
                 // Every 2000 items, a pending window message aborts the draw when breaking on
                 // messages is allowed.
-                if (breakmethod != WinMessages.MessageManager.BreakMessageMethod.DoNotBreak)
+                if (breakmethod != WinMessages.MessageManager.BreakMessageMethod.None)
                 {
                     if (ii % MessageQueMinFaces == 0)
                     {
@@ -677,7 +677,7 @@ namespace MiviTro.Professional.vdFigures
 
             private ObjectForIdResult EvaluateParallel(int ii)
             {
-                if (breakmethod != WinMessages.MessageManager.BreakMessageMethod.DoNotBreak)
+                if (breakmethod != WinMessages.MessageManager.BreakMessageMethod.None)
                 {
                     if (ii % MessageQueMinFaces == 0)
                     {
@@ -967,7 +967,7 @@ namespace MiviTro.Professional.vdFigures
                     // that they share the ECS matrix assigned below.
                     Matrix tras = new Matrix(this.ECSMatrix);
                     tras.Multiply(scale.GetInvertion());
-                    foreach (var pt in this.points)
+                    foreach (gPoint pt in this.points)
                     {
                         points.Add(tras.Transform(pt));
                     }
@@ -1230,7 +1230,7 @@ namespace MiviTro.Professional.vdFigures
                 this.mPointCloud.digitQuality = 0;
                 this.document.ActiveLayOut.Select3d(false, ScanFlag.NONE, OsnapMode.NONE, _ents,
                          MiviTro.Professional.vdObjects.vdDocument.LockLayerMethodEnum.EnableAddToSelections,
-                        viewpoints.Count == 1 ? MiviTro.Render.RenderSelect.SelectingMode.NormalWindow : MiviTro.Render.RenderSelect.SelectingMode.Crossing, viewpoints.Count == 1,
+                        viewpoints.Count == 1 ? MiviTro.Render.RenderSelect.SelectingMode.WindowPolygon : MiviTro.Render.RenderSelect.SelectingMode.CrossingWindowPolygon, viewpoints.Count == 1,
                          viewpointsToSelect, false, false, out selectObjs);
                 this.mPointCloud.digitQuality = tmpDigQ;
                 if (selectObjs != null)
@@ -1281,7 +1281,7 @@ namespace MiviTro.Professional.vdFigures
                     mPointCloud.mDrawIndexes.RemoveAll();
                 }
 
-                foreach (var idx in ialist)
+                foreach (int idx in ialist)
                 {
                     bool finded = this.mPointCloud.mDrawIndexes.FindValue(idx) >= 0;
                     if (control)
@@ -1387,7 +1387,7 @@ namespace MiviTro.Professional.vdFigures
 
                 this.Document.Prompt(null);
                 iu = _action.Value as Int32UniqueArray;
-                if (test == StatusCode.UserCancel || iu == null)
+                if (test == StatusCode.Cancel || iu == null)
                     return null;
             }
             else

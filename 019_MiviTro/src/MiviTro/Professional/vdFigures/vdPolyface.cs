@@ -3,10 +3,8 @@ using System.Collections.Generic;
 using MiviTro.DrawElements;
 using MiviTro.Geometry;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.Constants.Scripting;
 using MiviTro.Professional.Utilities;
 using MiviTro.Generics;
-using MiviTro.Professional.ComponentModel;
 using System.ComponentModel;
 using MiviTro.Render;
 using MiviTro.Serialize;
@@ -18,7 +16,6 @@ using System.Drawing.Design;
 using MiviTro.Professional.PropertyList;
 using System.Drawing;
 using System.Xml.Serialization;
-using MiviTro.Professional.CodeGenerator;
 using System.Runtime.InteropServices;
 
 namespace MiviTro.Professional.vdFigures
@@ -393,6 +390,7 @@ namespace MiviTro.Professional.vdFigures
     public class vdPolyface : vdFigure, IvdPolyface, Render.IPolyface,
         Render.ISupportdMappedImages, Render.ISupportSmoothAngle, Render.ISupportGradientColors, Render.ISectionClipCoverFacesColor
     {
+        public const string classname = "vdPolyface";
         [ComVisible(true)]
         public enum MeshType
         {
@@ -1136,7 +1134,7 @@ namespace MiviTro.Professional.vdFigures
         public bool Generate3dPathSection(gPoints path, vdArray<gPoints> section2d, gPoint sectionBasePoint2d, double SectionAngle, double SectionScale, Vector StartVector, Vector EndVector,
             bool TopBottomFaces, bool ClearVerts)
         {
-            GpcWrapper.ClippingPolyFace tmpcontour = Globals.Generate3dPathSection(section2d, sectionBasePoint2d, path, SectionAngle, SectionScale, StartVector, EndVector, 
+            MiviTro.Geometry.GpcWrapper.ClippingPolyFace tmpcontour = Globals.Generate3dPathSection(section2d, sectionBasePoint2d, path, SectionAngle, SectionScale, StartVector, EndVector, 
                 TopBottomFaces);
             if (tmpcontour == null || tmpcontour.vertices.Count == 0 || tmpcontour.facelist.Count == 0)
                 return false;
@@ -1224,7 +1222,7 @@ namespace MiviTro.Professional.vdFigures
             gPoints pathPoints = path.GetSamplePoints(CurveResolution, 0);
             if (pathPoints.Length() == 0)
                 return false;
-            GpcWrapper.ClippingPolyFace tmpcontour;
+            MiviTro.Geometry.GpcWrapper.ClippingPolyFace tmpcontour;
             bool TopBottomFaces = false;
             IvdHatchFigure polyHatch = section as IvdHatchFigure;
             if (polyHatch != null && polyHatch.HatchProperties != null && polyHatch.HatchProperties.FillMode != VdConstFill.VdFillModeNone)
@@ -1232,7 +1230,7 @@ namespace MiviTro.Professional.vdFigures
             // A 3D straight polyline path without bulges or splines is swept directly in world
             // space. Any other path is lathed in the curve's ECS, with the section base moved into
             // the section's ECS.
-            if (path is vdPolyline && ((vdPolyline)path).SPlineFlag == VdConstSplineFlag.NoSpline && !((vdPolyline)path).Is2D() &&
+            if (path is vdPolyline && ((vdPolyline)path).SPlineFlag == VdConstSplineFlag.SFlagSTANDARD && !((vdPolyline)path).Is2D() &&
                 !((vdPolyline)path).HasBulges())
             {
                 vdArray<gPoints> tmpSections = new vdArray<gPoints>();
@@ -1326,9 +1324,9 @@ namespace MiviTro.Professional.vdFigures
             gPoints pathPoints = path.GetSamplePoints(CurveResolution, 0);
             if (pathPoints.Length() == 0)
                 return false;
-            GpcWrapper.ClippingPolyFace tmpcontour;
+            MiviTro.Geometry.GpcWrapper.ClippingPolyFace tmpcontour;
             gPoints vertexlist;
-            if (path is vdPolyline && ((vdPolyline)path).SPlineFlag == VdConstSplineFlag.NoSpline && !((vdPolyline)path).Is2D() && !((vdPolyline)path).HasBulges())
+            if (path is vdPolyline && ((vdPolyline)path).SPlineFlag == VdConstSplineFlag.SFlagSTANDARD && !((vdPolyline)path).Is2D() && !((vdPolyline)path).HasBulges())
             {
                 vdArray<gPoints> section2d = section.HatchProperties.GetFilledPolygons(CurveResolution, 0);
                 bool TopBottomFaces = section != null && section.HatchProperties != null && section.HatchProperties.FillMode != VdConstFill.VdFillModeNone;
@@ -1337,7 +1335,7 @@ namespace MiviTro.Professional.vdFigures
             }
             else
             {
-                tmpcontour = new GpcWrapper.ClippingPolyFace();
+                tmpcontour = new MiviTro.Geometry.GpcWrapper.ClippingPolyFace();
                 Matrix mat = new Matrix();
                 Matrix mat_face = new Matrix();
                 // Each boundary curve of the hatch is swept separately. The filled regions are
@@ -1361,7 +1359,7 @@ namespace MiviTro.Professional.vdFigures
                 if (polygons != null)
                     foreach (gPoints polygon in polygons)
                     {
-                        GpcWrapper.ClippingPolyFace g = new GpcWrapper.ClippingPolyFace();
+                        MiviTro.Geometry.GpcWrapper.ClippingPolyFace g = new MiviTro.Geometry.GpcWrapper.ClippingPolyFace();
                         g.Merge(polygon.Triangulate(null), true);
                         tmpcontour.Merge(g.GetTransformCopy(mat), true);
                         tmpcontour.Merge(g.GetTransformCopy(mat_face), true);
@@ -1753,7 +1751,7 @@ namespace MiviTro.Professional.vdFigures
             int prop = 0x00000100;
             int vlItemInOrginalList;
             int vlItemInClearedList;
-            gPoint p;
+            int p;
             int v = 0;
             int v2 = 0;
             int i = 0;
@@ -2319,7 +2317,7 @@ namespace MiviTro.Professional.vdFigures
         /// <inheritdoc/>
         public override bool getOsnapPoints(Matrix object2viewcs, OsnapMode mode, gPoint pickPoi, gPoint LastPoi, int SegCount, OsnapPoints osnaps)
         {
-            if (mode == OsnapMode.NON)
+            if (mode == OsnapMode.NONE)
                 return false;
             int counter = osnaps.Count;
             if (SegCount == -1)
@@ -3401,12 +3399,12 @@ namespace MiviTro.Professional.vdFigures
                     ntexpos2 = polPos * (stride * 2);
                     for (int j = 0; j < stride; j++)
                     {
-                        gPoint p1 = VertexList[Math.Abs(pos[j]) + ((offset / 5) * 4) - 1];
-                        double px = m.A00 * p1.x + m.A10 * p1.y + m.A20 * p1.z;
-                        double py = m.A01 * p1.x + m.A11 * p1.y + m.A21 * p1.z;
+                        gPoint tp1 = VertexList[Math.Abs(pos[j]) + ((offset / 5) * 4) - 1];
+                        double px = m.A00 * tp1.x + m.A10 * tp1.y + m.A20 * tp1.z;
+                        double py = m.A01 * tp1.x + m.A11 * tp1.y + m.A21 * tp1.z;
                         double pz = 0;
                         if (worldNormalize)
-                            pz = m.A02 * p1.x + m.A12 * p1.y + m.A22 * p1.z;
+                            pz = m.A02 * tp1.x + m.A12 * tp1.y + m.A22 * tp1.z;
                         double tx = mat.A00 * px + mat.A01 * py + mat.A02 * pz + mat.A03;
                         double ty = mat.A10 * px + mat.A11 * py + mat.A12 * pz + mat.A13;
                         double tz = mat.A20 * px + mat.A21 * py + mat.A22 * pz + mat.A23;
@@ -3538,7 +3536,7 @@ namespace MiviTro.Professional.vdFigures
                 return false;
             if (!(render.ActiveRender is vdrawglRender) || (render is RenderSelect))
                 return false;
-            if (render.IsOpenGLRender && render.GlobalProperties.EdgeEffect != vdRenderGlobalProperties.RenderEdgeEffect.None)
+            if (render.IsOpenGLRender && render.GlobalProperties.EdgeEffect != vdRenderGlobalProperties.EdgeEffectFlag.UserDefine)
                 return false;
             // Near the origin the midpoint correction is skipped (midp = null makes getMeshes use
             // 0,0,0). Beyond OpenglCoordCorrectionLimit the vertices are shifted by the

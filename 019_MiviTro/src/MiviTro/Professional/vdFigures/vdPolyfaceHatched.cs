@@ -27,6 +27,7 @@ namespace MiviTro.Professional.vdFigures
      ComDefaultInterface(typeof(IvdPolyfaceHatched))]
     public class vdPolyfaceHatched : vdPolyface, IvdPolyfaceHatched, MiviTro.Render.ISupportedHatchPattern
     {
+        public const string classname = "vdPolyfaceHatched";
         public vdPolyfaceHatched(vdDocument doc)
             : this()
         {
@@ -204,7 +205,7 @@ namespace MiviTro.Professional.vdFigures
         {
             base.Dispose();
             ClearHatchPatternBinds();
-            vdDocument mdoc = Owner;
+            vdDocument mdoc = Owner as vdDocument;
         }
         public override void Update()
         {

@@ -21,6 +21,7 @@ namespace MiviTro.Professional.vdFigures
     [ComDefaultInterface(typeof(IvdPolyhatch))]
     public class vdPolyhatch : vdFigure, IvdHatchFigure, IvdPolyhatch, IvdToMesh
     {
+        public const string classname = "vdPolyhatch";
         [IgnoreFromObjectWalker]
         private vdHatchProperties mHatchProperties = null;
         [IgnoreFromObjectWalker]
@@ -544,7 +545,7 @@ namespace MiviTro.Professional.vdFigures
             {
                 if (ListStart(render)) return render.StatusDraw;
                 vdRender.DrawStatus status = base.Draw(render);
-                if (status == vdRender.DrawStatus.Continue)
+                if (status == vdRender.DrawStatus.Successed)
                 {
                     bool intacSelection = !this.ECSMatrix.IsUnitMatrix();
                     if (intacSelection) render.PushMatrix(ECSMatrix);
@@ -580,7 +581,7 @@ namespace MiviTro.Professional.vdFigures
                                 render.PushDrawFigureList(curve);
                                 render.PushMatrix(curve.ECSMatrix);
                                 render.DrawPLine(curve, thispoints, this.Thickness,
-                                    (vdRender.PolylineFlag)(((drawBoundary == true && this.HatchProperties != null && this.HatchProperties.FillMode != VdConstFill.VdFillModeNone ? vdRender.PolylineFlag.PLFLAG_NOHOLETEST : vdRender.PolylineFlag.PLFLAG_NONE))));
+                                    (vdRender.PolylineFlag)(((drawBoundary == true && this.HatchProperties != null && this.HatchProperties.FillMode != VdConstFill.VdFillModeNone ? vdRender.PolylineFlag.PLFLAG_NOHOLETEST : vdRender.PolylineFlag.None))));
                                 render.PopDrawFigureList();
                                 render.PopMatrix();
                                 status = render.StatusDraw;

@@ -26,6 +26,7 @@ namespace MiviTro.Professional.vdFigures
 	[Guid("692C99D9-36E2-43B5-A8A6-83582C3140A4")]
 	public class vdPolyline : vdCurve, IvdHatchFigure, IvdPolyline, IvdCurve, IvdFigure, IvdPrimary, IvdObject, IvdBaseObject, IBaseObject, IvdFillet
 	{
+	    public const string classname = "vdPolyline";
 		[ComVisible(true)]
 		public enum CombineMode
 		{
@@ -1808,7 +1809,7 @@ namespace MiviTro.Professional.vdFigures
 			}
 			if (Document != null)
 			{
-				Document.UndoHistory.StoreUndoGroup(enabled: true);
+				Document.UndoHistory.StoreUndoGroup(begin: true);
 			}
 			vdEntities vdEntities3 = new vdEntities();
 			foreach (vdFigure item in (IEnumerable)entities)
@@ -1840,7 +1841,7 @@ namespace MiviTro.Professional.vdFigures
 			while (flag);
 			if (Document != null)
 			{
-				Document.UndoHistory.StoreUndoGroup(enabled: false);
+				Document.UndoHistory.StoreUndoGroup(begin: false);
 			}
 			return vdEntities2;
 		}
@@ -2087,10 +2088,10 @@ namespace MiviTro.Professional.vdFigures
 			{
 				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
 				Matrix eCSMatrix = new Matrix(ECSMatrix);
-				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, checkClosed: false);
+				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, CheckMirror: false);
 				vdPolyline2.ExtrusionVector = new Vector();
 				vdPolyline2.FilletRadius(Radius);
-				eCSMatrix.Transform(vdPolyline2.VertexList, checkClosed: false);
+				eCSMatrix.Transform(vdPolyline2.VertexList, CheckMirror: false);
 				VertexList = vdPolyline2.VertexList;
 				Update();
 				return;
@@ -2168,10 +2169,10 @@ namespace MiviTro.Professional.vdFigures
 			{
 				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
 				Matrix eCSMatrix = new Matrix(ECSMatrix);
-				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, checkClosed: false);
+				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, CheckMirror: false);
 				vdPolyline2.ExtrusionVector = new Vector();
 				bool result2 = vdPolyline2.FilletRadiusAtIndex(Radius, Index);
-				eCSMatrix.Transform(vdPolyline2.VertexList, checkClosed: false);
+				eCSMatrix.Transform(vdPolyline2.VertexList, CheckMirror: false);
 				VertexList = vdPolyline2.VertexList;
 				Update();
 				return result2;
@@ -3064,7 +3065,7 @@ namespace MiviTro.Professional.vdFigures
 			}
 			if (Document != null)
 			{
-				Document.UndoHistory.StoreUndoGroup(enabled: true);
+				Document.UndoHistory.StoreUndoGroup(begin: true);
 			}
 			vdPolyline vdPolyline2 = new vdPolyline();
 			vdPolyline2.MatchProperties(this, null);
@@ -3149,7 +3150,7 @@ namespace MiviTro.Professional.vdFigures
 			Globals.DefaultPointEquality = defaultPointEquality;
 			if (Document != null)
 			{
-				Document.UndoHistory.StoreUndoGroup(enabled: false);
+				Document.UndoHistory.StoreUndoGroup(begin: false);
 			}
 			return result;
 		}
@@ -3928,7 +3929,7 @@ namespace MiviTro.Professional.vdFigures
 			return gPoints2;
 		}
 
-		public override gPoints GetSamplePoints(int curveResolution, double pixelSize)
+		public override gPoints GetSamplePoints(int curveResolution = 0, double pixelSize = 0.0)
 		{
 			return GetSamplePoints(curveResolution, pixelSize, VertexList);
 		}
@@ -4234,7 +4235,7 @@ namespace MiviTro.Professional.vdFigures
 			if (Document != null)
 			{
 				Document.PushMatchXproperties(exlodeHatch ? Document.MatchXproperties : (vdDocument.MatchXpropertiesFlag)1);
-				Document.UndoHistory.PushEnable(enable: false);
+				Document.UndoHistory.PushEnable(bvalue: false);
 			}
 			if (!exlodeHatch || HatchProperties == null || HatchProperties.DrawBoundary)
 			{
@@ -4442,7 +4443,7 @@ namespace MiviTro.Professional.vdFigures
 			{
 				double length = StartTangent.Length;
 				Vector vector = StartTangent.Clone() as Vector;
-				mat.TransformVector(vector, CheckErrors: true);
+				mat.TransformVector(vector, normalize: true);
 				vector *= length;
 				StartTangent = vector;
 			}
@@ -4450,7 +4451,7 @@ namespace MiviTro.Professional.vdFigures
 			{
 				double length2 = EndTangent.Length;
 				Vector vector2 = EndTangent.Clone() as Vector;
-				mat.TransformVector(vector2, CheckErrors: true);
+				mat.TransformVector(vector2, normalize: true);
 				vector2 *= length2;
 				EndTangent = vector2;
 			}
@@ -4501,7 +4502,7 @@ namespace MiviTro.Professional.vdFigures
 					return render.StatusDraw;
 				}
 				vdRender.DrawStatus statusDraw = base.Draw(render);
-				if (statusDraw == vdRender.DrawStatus.OK)
+				if (statusDraw == vdRender.DrawStatus.Successed)
 				{
 					mSamplePoints = GetSamplePointsThis(render.CurveResolution, num);
 					if (mSamplePoints.Count > 1)
@@ -4734,7 +4735,7 @@ namespace MiviTro.Professional.vdFigures
 			points.RemoveEqualPoints();
 			if (prevpois.Count == 1 && points.Count == 2)
 			{
-				simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Triangle, gPoints.Create(prevpois[0], points[1], points[0]), CounterClockwise: false, mInv);
+				simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Triangle, gPoints.Create(prevpois[0], points[1], points[0]), isSubtructed: false, mInv);
 				if (simplePolygonSegment.IsValid)
 				{
 					ret.AddItem(simplePolygonSegment);
@@ -4742,7 +4743,7 @@ namespace MiviTro.Professional.vdFigures
 			}
 			else if (prevpois.Count == 2 && points.Count == 1)
 			{
-				simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Triangle, gPoints.Create(prevpois[0], prevpois[1], points[0]), CounterClockwise: false, mInv);
+				simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Triangle, gPoints.Create(prevpois[0], prevpois[1], points[0]), isSubtructed: false, mInv);
 				if (simplePolygonSegment.IsValid)
 				{
 					ret.AddItem(simplePolygonSegment);
@@ -4752,7 +4753,7 @@ namespace MiviTro.Professional.vdFigures
 			{
 				if (Globals.AreEqual(prevpois[0].x, points[0].x, Globals.DefaultPointEquality) && Globals.AreEqual(prevpois[1].x, points[1].x, Globals.DefaultPointEquality))
 				{
-					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Rectangle, gPoints.Create(prevpois[0], prevpois[1], points[0], points[1]), CounterClockwise: false, mInv);
+					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Rectangle, gPoints.Create(prevpois[0], prevpois[1], points[0], points[1]), isSubtructed: false, mInv);
 					if (simplePolygonSegment.IsValid)
 					{
 						ret.AddItem(simplePolygonSegment);
@@ -4760,7 +4761,7 @@ namespace MiviTro.Professional.vdFigures
 				}
 				else if (Globals.AreEqual(prevpois[0].Distance3D(prevpois[1]), points[0].Distance3D(points[1]), Globals.DefaultPointEquality))
 				{
-					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Parallelogram, gPoints.Create(prevpois[0], prevpois[1], points[0], points[1]), CounterClockwise: false, mInv);
+					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Parallelogram, gPoints.Create(prevpois[0], prevpois[1], points[0], points[1]), isSubtructed: false, mInv);
 					if (simplePolygonSegment.IsValid)
 					{
 						ret.AddItem(simplePolygonSegment);
@@ -4768,7 +4769,7 @@ namespace MiviTro.Professional.vdFigures
 				}
 				else
 				{
-					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Trapezium, gPoints.Create(prevpois[0], prevpois[1], points[0], points[1]), CounterClockwise: false, mInv);
+					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Trapezium, gPoints.Create(prevpois[0], prevpois[1], points[0], points[1]), isSubtructed: false, mInv);
 					if (simplePolygonSegment.IsValid)
 					{
 						ret.AddItem(simplePolygonSegment);
@@ -4911,10 +4912,10 @@ namespace MiviTro.Professional.vdFigures
 			{
 				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
 				Matrix eCSMatrix = new Matrix(ECSMatrix);
-				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, checkClosed: false);
+				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, CheckMirror: false);
 				vdPolyline2.ExtrusionVector = new Vector();
 				result2 = vdPolyline2.ChamferAtIndex(index, argument1, argument2, method, trim, result);
-				eCSMatrix.Transform(vdPolyline2.VertexList, checkClosed: false);
+				eCSMatrix.Transform(vdPolyline2.VertexList, CheckMirror: false);
 				VertexList = vdPolyline2.VertexList;
 				Update();
 				return result2;
@@ -4988,7 +4989,7 @@ namespace MiviTro.Professional.vdFigures
 					gPoint4 = VertexList[index + 1].AsgPoint();
 				}
 			}
-			if (method == vdDocument.ChamferMethodEnum.EqualDistances)
+			if (method == vdDocument.ChamferMethodEnum.Distance)
 			{
 				double num3 = gPoint3.Distance3D(gPoint2);
 				double a = Math.Abs(argument1);
@@ -5067,10 +5068,10 @@ namespace MiviTro.Professional.vdFigures
 			{
 				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
 				Matrix eCSMatrix = new Matrix(ECSMatrix);
-				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, checkClosed: false);
+				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, CheckMirror: false);
 				vdPolyline2.ExtrusionVector = new Vector();
 				num = vdPolyline2.Chamfer(argument1, argument2, method, trim, out result);
-				eCSMatrix.Transform(vdPolyline2.VertexList, checkClosed: false);
+				eCSMatrix.Transform(vdPolyline2.VertexList, CheckMirror: false);
 				VertexList = vdPolyline2.VertexList;
 				Update();
 				return num;

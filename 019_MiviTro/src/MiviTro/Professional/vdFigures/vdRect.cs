@@ -76,6 +76,7 @@ namespace MiviTro.Professional.vdFigures
     [ComDefaultInterface(typeof(IvdRect))]
     public class vdRect : vdCurve, IvdHatchFigure, IvdRect, IvdAsPolyline
     {
+        public const string classname = "vdRect";
 
         #region Fields
 
@@ -857,7 +858,7 @@ namespace MiviTro.Professional.vdFigures
         {
             if (!base.InternalsetDocumentDefaults()) return false;
             // New rectangles take the document's active hatch only when its fill mode is not none.
-            if (Document.ActiveHatchProperties.FillMode != HatchFillModeEnum.HatchFillModeNone)
+            if (Document.ActiveHatchProperties.FillMode != VdConstFill.VdFillModeNone)
                 HatchProperties = Document.ActiveHatchProperties;
             return true;
         }
@@ -978,7 +979,7 @@ namespace MiviTro.Professional.vdFigures
 
                 vdRender.DrawStatus result = base.Draw(render);
 
-                if (result == vdRender.DrawStatus.Sucess)
+                if (result == vdRender.DrawStatus.Successed)
                 {
                     mSamplePoints = this.GetSamplePointsThis(render.CurveResolution, render.CurveResPixelSize);
                     render.PushMatrix(this.ECSMatrix);
@@ -1006,8 +1007,8 @@ namespace MiviTro.Professional.vdFigures
 
                     if (Thickness != 0 || DrawBoundary)
                     {
-                        render.DrawPLine(this, mSamplePoints, Thickness, DrawBoundary && HatchProperties != null && HatchProperties.FillMode != HatchFillModeEnum.HatchFillModeNone ?
-                            vdRender.PolylineFlag.PlinegenFlagClose : vdRender.PolylineFlag.PlinegenNone);
+                        render.DrawPLine(this, mSamplePoints, Thickness, DrawBoundary && HatchProperties != null && HatchProperties.FillMode != VdConstFill.VdFillModeNone ?
+                            vdRender.PolylineFlag.SKIPPOLYLINEENDS : vdRender.PolylineFlag.None);
                         result = render.StatusDraw;
                     }
 
@@ -1081,7 +1082,7 @@ namespace MiviTro.Professional.vdFigures
         #region getOsnapPoints
         public override bool getOsnapPoints(Matrix object2viewcs, OsnapMode mode, gPoint pickPoi, gPoint LastPoi, int SegCount, OsnapPoints osnaps)
         {
-            if (mode == OsnapMode.None) return false;
+            if (mode == OsnapMode.NONE) return false;
 
             if (mode == OsnapMode.GEOCENTER)
             {
@@ -1154,7 +1155,7 @@ namespace MiviTro.Professional.vdFigures
         {
             gPoints profile = this.GetSamplePoints(CurveResolution, 0);
             bool fillRegion;
-            if (this.HatchProperties != null && this.HatchProperties.FillMode != HatchFillModeEnum.HatchFillModeNone)
+            if (this.HatchProperties != null && this.HatchProperties.FillMode != VdConstFill.VdFillModeNone)
                 fillRegion = true;
             else
                 fillRegion = false;
@@ -1172,7 +1173,7 @@ namespace MiviTro.Professional.vdFigures
             base.Serialize(serializer);
             // A hatch with fill mode none is not written, so after loading the rectangle has no
             // hatch.
-            if (mHatchProperties != null && mHatchProperties.FillMode != HatchFillModeEnum.HatchFillModeNone)
+            if (mHatchProperties != null && mHatchProperties.FillMode != VdConstFill.VdFillModeNone)
                 serializer.Serialize(this.mHatchProperties, "HatchProperties");
 
             serializer.Serialize(mInsertionPoint, "InsertionPoint");

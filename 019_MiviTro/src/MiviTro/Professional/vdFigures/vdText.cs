@@ -23,7 +23,8 @@ namespace MiviTro.Professional.vdFigures
 	/// </summary>
 	[GuidAttribute("6C1580B6-9E64-4D9F-B406-7A1F86C79168"), ClassInterface(ClassInterfaceType.None), ComVisible(true), ComDefaultInterface(typeof(IvdText))]
 	public	class vdText : vdFigure, IvdText, IAlignToView, IvdTextCommon
-	{	
+	{
+	    public const string classname = "vdText";	
         /// <summary>
         /// Sets the text directly, with no modify events, no history and no string conversion,
         /// unlike the TextString setter.
@@ -464,7 +465,7 @@ namespace MiviTro.Professional.vdFigures
 		public override bool getOsnapPoints(Matrix object2viewcs, OsnapMode mode, gPoint pickPoi, gPoint LastPoi, int SegCount, OsnapPoints osnaps)
 		{
             // Only the insertion snap is offered. Any other mode adds nothing and returns false.
-            if (mode == OsnapMode.NON) return false;
+            if (mode == OsnapMode.NONE) return false;
             int prevCount = osnaps.Count;
             if (mode==OsnapMode.INS )
                 osnaps.AddItem(new OsnapPoint(InsertionPoint, mode, object2viewcs, ECSMatrix,OsnapPoint.PointCoordSystem.World,this,osnaps.RenderingObject as IvdRenderViewProperties));

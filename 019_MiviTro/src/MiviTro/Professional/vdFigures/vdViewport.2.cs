@@ -12,7 +12,6 @@ using MiviTro.Professional.Utilities;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.ComponentModel;
 using System.Runtime.InteropServices;
 namespace MiviTro.Professional.vdFigures
 {
@@ -25,6 +24,7 @@ namespace MiviTro.Professional.vdFigures
 	[ComDefaultInterface(typeof(IvdViewport))]
 	public sealed class vdViewport : vdFigure, IvdViewport, IvdRenderingView, IgrPrinterProperties, IHasDocument, IBaseActionContainer, IFrozenLayers, Iviewport, ISupportResolveReferenceObjects
 	{
+	    public const string classname = "vdViewport";
 		#region Member Variables
 		Stack m_Actions;
 		vdHandle mClipHandleForOpenVDF;
@@ -1583,7 +1583,7 @@ namespace MiviTro.Professional.vdFigures
 			if (checkIfLayoutIsActive && layout.IsActive == false)
 				return false;
 
-			if (layout.SpaceMode != vdLayout.SpaceModeEnum.PaperSpace)
+			if (layout.SpaceMode != VdConstSpaceMode.SPACEMOD_PAPER)
 				return false;
 
 			if (layout.ActiveViewPort == this)
@@ -2520,6 +2520,14 @@ namespace MiviTro.Professional.vdFigures
 
 		#endregion
 
+		/// <summary>
+		/// The settings of the document the viewport belongs to.
+		/// </summary>
+		public IDocumentProperties DocProperties
+		{
+			get { return Document; }
+		}
+
 		#region VDraw2 Routines
 		/// <summary>
 		/// Add current zoom to the zoom history.
@@ -2726,7 +2734,7 @@ namespace MiviTro.Professional.vdFigures
 
             MiviTro.Render.vdRender.DrawStatus status = WindowRender.StatusDraw;
 			double saveScale = WindowRender.VportScaleMultiplier;
-			WindowRender.PushClipPerigram(WindowRender.CurrentMatrix, ClipBoundaryPoints, GpcWrapper.ClippingOperation.Intersection);
+			WindowRender.PushClipPerigram(WindowRender.CurrentMatrix, ClipBoundaryPoints, MiviTro.Geometry.GpcWrapper.ClippingOperation.Intersection);
 			WindowRender.VportScaleMultiplier = this.ViewportScale;
 			WindowRender.ActiveRender.VportScaleMultiplier = this.ViewportScale;
 			WindowRender.PushMatrix(new MiviTro.Geometry.Matrix());
@@ -3052,7 +3060,7 @@ namespace MiviTro.Professional.vdFigures
 								{
 									if (mRenderFormatBinds.ContainsKey(imageid))
 									{
-										WindowRender.PushClipPerigram(WindowRender.CurrentMatrix, clipPointsSave, GpcWrapper.ClippingOperation.Intersection);
+										WindowRender.PushClipPerigram(WindowRender.CurrentMatrix, clipPointsSave, MiviTro.Geometry.GpcWrapper.ClippingOperation.Intersection);
 										Box ext = mRenderFormatBinds[imageid];
 										Matrix mat = new Matrix();
 										mat.TranslateMatrix(ext.Min);
@@ -3239,7 +3247,7 @@ namespace MiviTro.Professional.vdFigures
 									MiviTro.Professional.vdObjects.vdDocument.ShareListsEnum shareListSave = this.ShareLists;
 									if (shareListSave == MiviTro.Professional.vdObjects.vdDocument.ShareListsEnum.DocumentDefault)
 										shareListSave = Document.ShareLists;
-									if (shareListSave == MiviTro.Professional.vdObjects.vdDocument.ShareListsEnum.Yes)
+									if (shareListSave == MiviTro.Professional.vdObjects.vdDocument.ShareListsEnum.On)
 									{
 										//share lists
 										MiviTro.Render.vdRender.ShareLists(Document.Model.Render.ActiveRender, clipRender.ActiveRender);
@@ -3260,7 +3268,7 @@ namespace MiviTro.Professional.vdFigures
 											// clip render. The boundary is mapped from world to
 											// pixel space and then into the clip render's view
 											// space.
-											clipRender.PushClipPerigram(WindowRender.World2Pixelmatrix*clipRender.Pixel2ViewMatrix, clipPointsSave, GpcWrapper.ClippingOperation.Intersection);
+											clipRender.PushClipPerigram(WindowRender.World2Pixelmatrix*clipRender.Pixel2ViewMatrix, clipPointsSave, MiviTro.Geometry.GpcWrapper.ClippingOperation.Intersection);
 										}
 
 										if (this.GridMeasure != null)
@@ -3331,7 +3339,7 @@ namespace MiviTro.Professional.vdFigures
 									  // pushed whenever the tile is composited onto the window.
 									  if (useBitmap == false)
 									  {
-										WindowRender.PushClipPerigram(WindowRender.CurrentMatrix, clipPointsSave, GpcWrapper.ClippingOperation.Intersection);
+										WindowRender.PushClipPerigram(WindowRender.CurrentMatrix, clipPointsSave, MiviTro.Geometry.GpcWrapper.ClippingOperation.Intersection);
 									  }
 									  if (dontdrawbmp == false)
 									  {
@@ -3388,7 +3396,7 @@ namespace MiviTro.Professional.vdFigures
 										  else
 										  {
 
-											  Region saveClipRegion = WindowRender.graphics.Clip;
+											  System.Drawing.Region saveClipRegion = WindowRender.graphics.Clip;
 											  // A viewport boundary that is a plain axis-aligned
 											  // rectangle needs no region clip, because the bitmap
 											  // already has its shape. The window clip is dropped
@@ -3594,7 +3602,7 @@ namespace MiviTro.Professional.vdFigures
 			// Osnaps are given only for the rectangular frame. A viewport clipped by a curve
 			// returns none.
 			if (mClipObj != null) return false;
-			if (mode == Geometry.OsnapMode.None) return false;
+			if (mode == Geometry.OsnapMode.NONE) return false;
 			int ct = osnaps.Count;
 			// SegCount from 0 to 3 picks one edge of the closed rectangle, starting from the
 			// lower-left. A value of -1 takes all four edges. Any other value returns false.

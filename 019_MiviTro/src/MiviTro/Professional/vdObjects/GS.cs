@@ -17,6 +17,7 @@ namespace MiviTro.Professional.vdObjects
     [Guid("61500C9A-BCE2-4208-89D2-BE1E5E094828")]
     public class PrinterScale : BaseObject, IPrinterScale, IFromString
     {
+        public const string classname = "PrinterScale";
         private double mNumerator;
         private double mDenumerator;
         public double Numerator
@@ -83,6 +84,7 @@ namespace MiviTro.Professional.vdObjects
     [Guid("C83B1A6E-8B14-4A00-A341-69FA48D9B46C")]
     public class MARGINS : BaseObject , IMARGINS, IFromString
     {
+        public const string classname = "MARGINS";
         private int mLeft;
         private int mTop;
         private int mRight;

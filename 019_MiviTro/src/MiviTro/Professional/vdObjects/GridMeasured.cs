@@ -3,7 +3,6 @@ using System.Drawing;
 using System.Globalization;
 using System.Runtime.InteropServices;
 using System.ComponentModel;
-using System.Drawing.Drawing2D;
 using System.Windows.Forms;
 using MiviTro.Actions;
 using MiviTro.DrawElements;
@@ -22,6 +21,7 @@ namespace MiviTro.Professional.vdObjects
     ComDefaultInterface(typeof(IGridMeasured)), Guid("E3390B16-0114-4f21-A8B9-3896C4BB9108")]
     public sealed class GridMeasured : vdBaseObject, IGridMeasured
     {
+        public const string classname = "GridMeasured";
         /// <summary>
         /// Specify the placement of the x and y coords in each grid line.
         /// </summary>
@@ -523,7 +523,7 @@ namespace MiviTro.Professional.vdObjects
                 {
                 }
             }
-            return lunits.FormatDecimalPrecision(value, 1, zeros);
+            return (Document != null ? Document.lunits : new LUnits()).FormatDecimalPrecision(value, 1, zeros);
         }
 
         double DeviceMillimetersToDrawingUnits(vdRender render, bool usevportscale, double LengthInMM)
@@ -597,7 +597,7 @@ namespace MiviTro.Professional.vdObjects
                     // 0.5}, a multiplier of 10 and a minimum of 3.7 drawing units, the first pass
                     // gives 0.1, 0.25 and 0.5 and none qualify. The second pass gives 1, 2.5 and
                     // 5, so the space is 5.
-                    if (minumSpace > minLineDistance || minumSpace.AreEqualLength(minLineDistance))
+                    if (minumSpace > minLineDistance || Globals.AreEqualLength(minumSpace, minLineDistance))
                     {
                         space = minumSpace;
                         break;
@@ -630,7 +630,7 @@ namespace MiviTro.Professional.vdObjects
             double viewangle = CM.Xdir.Angle2DDirection();
             // With ViewOnlyInUCS, the grid is shown only when the view looks straight along the
             // user Z axis with an unrotated X direction.
-            return zdir.isUnitLength() && viewangle.AreEqualAngle(0); // only plane!
+            return zdir.isUnitLength() && Globals.AreEqualAngle(viewangle, 0); // only plane!
         }
 
         internal void StartRendering(vdRender render)

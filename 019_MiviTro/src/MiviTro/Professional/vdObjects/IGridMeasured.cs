@@ -6,7 +6,6 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Geometry;
-using MiviTro.Professional.Painters;
 using MiviTro.Professional.Constants;
 using System.Runtime.InteropServices;
 

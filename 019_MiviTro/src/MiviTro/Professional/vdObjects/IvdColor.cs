@@ -3,7 +3,6 @@ using System.Runtime.InteropServices;
 using MiviTro.Geometry;
 using System.Drawing;
 using MiviTro.Serialize;
-using MiviTro.Professional.ComponentModel;
 
 namespace MiviTro.Professional.vdObjects
 {

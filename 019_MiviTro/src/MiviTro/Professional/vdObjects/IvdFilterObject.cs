@@ -1,7 +1,6 @@
 using System;
 using System.Runtime.InteropServices;
 using MiviTro.Professional.Dialogs;
-using MiviTro.Professional.Interfaces;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 

@@ -2,7 +2,6 @@ using System;
 using System.Runtime.InteropServices;
 using MiviTro.Geometry;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.ObjectSnapUtilities;
 using MiviTro.Professional.Utilities;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;

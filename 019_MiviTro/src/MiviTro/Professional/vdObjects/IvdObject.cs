@@ -1,6 +1,5 @@
 using System;
 using System.Runtime.InteropServices;
-using MiviTro.Professional.Interfaces;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 

@@ -1,5 +1,4 @@
 using System.Runtime.InteropServices;
-using MiviTro.Professional.Interfaces;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdPrimaries;

@@ -4,7 +4,6 @@ using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Utilities;
 using MiviTro.Serialize;
-using MiviTro.Serialize.BlockLib;
 using MiviTro.Generics;
 using System.Collections.Generic;
 using System.Net;

@@ -12,6 +12,7 @@ namespace MiviTro.Professional.vdObjects
     [ComVisible(true), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(ILoadUnknownObjectsEventArgs)), Guid("B866E97C-4E0A-4d8a-A6AF-C91902F7F9FF")]
     public class LoadUnknownObjectsEventArgs : System.EventArgs ,ILoadUnknownObjectsEventArgs 
     {
+        public const string classname = "LoadUnknownObjectsEventArgs";
         private LoadUnknownObjectsDataType mdataType;
         private object mData;
         private vdPrimary mConvertedObject;

@@ -1,6 +1,4 @@
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.vdObjects.Commands;
 using MiviTro.Serialize;
 
 namespace MiviTro.Professional.vdObjects

@@ -5,7 +5,6 @@ using MiviTro.Geometry;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Serialize;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.Interfaces;
 using MiviTro.Render;
 using MiviTro.Professional.Exceptions;
 using System.ComponentModel;
@@ -14,7 +13,6 @@ using System.Runtime.InteropServices;
 using System.Xml.Serialization;
 using System.Xml.Schema;
 using MiviTro.Professional.UndoRedo;
-using MiviTro.Professional.Implementations;
 
 namespace MiviTro.Professional.vdObjects
 {
@@ -76,6 +74,7 @@ namespace MiviTro.Professional.vdObjects
     [Guid("93C46593-732B-4CD1-9642-1A1A7B3B98A4")]
     public sealed class vdColor : vdBaseObject, IVDSerialise, ICloneable, IvdColor
 	{
+        public const string classname = "vdColor";
 		#region Nested types
 		/// <summary>
 		/// The color type that the vdColor object uses to identify the color.

@@ -225,18 +225,18 @@ namespace MiviTro.Professional.vdObjects
     {
       base.OnLostFocus(e);
     }
-    private void GiveLostFocus(Control container)
+    private void GiveLostFocus(System.Windows.Forms.Control container)
     {
-      foreach (Control control in container.Controls)
+      foreach (System.Windows.Forms.Control control in container.Controls)
       {
         control.LostFocus += new EventHandler(HandleLostFocus);
         if (control.Controls != null)
           GiveLostFocus(control);
       }
     }
-    private void RemoveLostFocus(Control container)
+    private void RemoveLostFocus(System.Windows.Forms.Control container)
     {
-      foreach (Control control in container.Controls)
+      foreach (System.Windows.Forms.Control control in container.Controls)
       {
         control.LostFocus -= new EventHandler(HandleLostFocus);
         if (control.Controls != null)
@@ -247,17 +247,17 @@ namespace MiviTro.Professional.vdObjects
     /// Direct children are checked before recursing, so a focused child is found without searching
     /// the deeper levels first.
     /// </summary>
-    private static Control FindFocusedControl(Control container)
+    private static System.Windows.Forms.Control FindFocusedControl(System.Windows.Forms.Control container)
     {
-      foreach (Control childControl in container.Controls)
+      foreach (System.Windows.Forms.Control childControl in container.Controls)
       {
         if (childControl.Focused)
           return childControl;
       }
 
-      foreach (Control childControl in container.Controls)
+      foreach (System.Windows.Forms.Control childControl in container.Controls)
       {
-        Control focused = FindFocusedControl(childControl);
+        System.Windows.Forms.Control focused = FindFocusedControl(childControl);
         if (focused != null)
           return focused;
       }
@@ -302,7 +302,7 @@ namespace MiviTro.Professional.vdObjects
       Alpha = (byte)nAlpha.Value;
       flag = false;
     }
-    private void SetLabelColorIndex(Control label, int colorindex, bool asrgb = false)
+    private void SetLabelColorIndex(System.Windows.Forms.Control label, int colorindex, bool asrgb = false)
     {
       if (asrgb)
       {
@@ -315,7 +315,7 @@ namespace MiviTro.Professional.vdObjects
       label.BackColor = mcolor.Palette[colorindex].SystemColor;
       label.ForeColor = GetTextColor(label.BackColor);
     }
-    private void SetLabelColor(Control label, Color color)
+    private void SetLabelColor(System.Windows.Forms.Control label, Color color)
     {
       label.BackColor = color;
       label.ForeColor = GetTextColor(label.BackColor);
@@ -1165,17 +1165,17 @@ namespace MiviTro.Professional.vdObjects
       bool ApplyParentColors = (VdrawDialogs.ApplyParentColors & VdrawDialogs.ApplyParentColorsEnum.ColorSelection) == VdrawDialogs.ApplyParentColorsEnum.ColorSelection;
       if (this.Parent != null && ApplyParentColors)
       {
-        foreach (Control ctrl in this.Controls)
+        foreach (System.Windows.Forms.Control ctrl in this.Controls)
         {
           ctrl.BackColor = this.Parent.BackColor;
           ctrl.ForeColor = this.Parent.ForeColor;
         }
-        foreach (Control ctrl in this.tabIndexColor.Controls)
+        foreach (System.Windows.Forms.Control ctrl in this.tabIndexColor.Controls)
         {
           ctrl.BackColor = this.Parent.BackColor;
           ctrl.ForeColor = this.Parent.ForeColor;
         }
-        foreach (Control ctrl in this.tabTrueColor.Controls)
+        foreach (System.Windows.Forms.Control ctrl in this.tabTrueColor.Controls)
         {
           ctrl.BackColor = this.Parent.BackColor;
           ctrl.ForeColor = this.Parent.ForeColor;

@@ -6,7 +6,6 @@ using MiviTro.Geometry;
 using MiviTro.Serialize;
 using System.Drawing.Drawing2D;
 using System.Runtime.InteropServices;
-using MiviTro.Misc;
 
 
 namespace MiviTro.Professional.vdObjects

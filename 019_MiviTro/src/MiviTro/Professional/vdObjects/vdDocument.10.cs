@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Runtime.InteropServices;
 using System.CodeDom;
 using System.ComponentModel;
@@ -9,28 +9,20 @@ using MiviTro.Render;
 using MiviTro.Actions;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.Interfaces;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.vdUtilities;
 using MiviTro.Professional.Utilities;
 using MiviTro.Professional.vdFigures;
-using System.IO.Packaging;
 using System.Windows.Forms.Design;
 using MiviTro.Professional.Dialogs;
 using System.Drawing;
 using System.Drawing.Design;
-using MiviTro.Professional.vdLibrary;
 using MiviTro.Professional.Components;
 using MiviTro.Professional.vdEventArgs;
 using MiviTro.Professional.ActionUtilities;
-using MiviTro.Professional.ActionUtilities.ActionTemplates;
-using MiviTro.Professional.CadExceptions;
 using System.Diagnostics.CodeAnalysis;
 using System.Xml.Schema;
 using System.Reflection.Emit;
-using MiviTro.Professional.vdCollections.Exceptions;
 using System.Net.Mail;
-using MiviTro.Professional.ControlObjects;
 using System.ComponentModel.Design;
 using System.Windows.Forms;
 
@@ -41,6 +33,7 @@ namespace MiviTro.Professional.vdObjects
     /// </summary>
     public sealed partial class vdDocument : vdBaseObject, IvdDocument
     {
+        public const string classname = "vdDocument";
         #region XData Enums
 
         /// <summary>
@@ -65,6 +58,11 @@ namespace MiviTro.Professional.vdObjects
             EnableGetEntityFromPoint = 0x0010,
             EnableShowObjectToolTip = 0x0020,
             EnableSelectionPreviewDraw = 0x0040,
+            /// <summary>
+            /// The one bit outside EnableAll: frozen layers count too (a grip job pushes it so
+            /// that figures on frozen layers can still be picked).
+            /// </summary>
+            IncludeFrozenLayers = 0x80,
             /// <summary>
             /// 0xFF - 0x80 = 0x7F, which is exactly the seven Enable bits from 0x01 to 0x40 ORed
             /// together.

@@ -6,28 +6,19 @@ using System.Net.Mail;
 using System.Security.Permissions;
 using System.Threading;
 using System.Windows.Forms;
-using RenderFormats.JavaScriptObjectReader;
 using MiviTro.Actions;
 using MiviTro.Geometry;
 using MiviTro.Professional.Actions;
 using MiviTro.Professional.ActionUtilities;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.Ctl;
-using MiviTro.Professional.EventArguments;
-using MiviTro.Professional.IConverter;
-using MiviTro.Professional.ObjectWalker;
-using MiviTro.Professional.Schema;
-using MiviTro.Professional.ScriptObjects;
 using MiviTro.Professional.UndoRedo;
 using MiviTro.Professional.Utilities;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.Win2002XPsrc;
 using MiviTro.Render;
 using MiviTro.Serialize;
-using MiviTro.Translators;
 using MiviTro.WinMessages;
 
 namespace MiviTro.Professional.vdObjects;
@@ -40,16 +31,8 @@ public sealed partial class vdDocument : vdBaseObject, IvdDocument, ISupportObje
     private Stack<MatchXpropertiesFlag> mMachXproperties = new Stack<MatchXpropertiesFlag>();
     private System.Windows.Forms.Timer mTimer = new System.Windows.Forms.Timer();
     private bool mShowUCSAxis = true;
-    private int mImageSaveSize = 768;
-    private bool mDisableXrefToolTips = true;
-    private bool mEnableAutoGripOn = true;
-    private BlockStdLayerOperFlag mBlockStdLayerOper = BlockStdLayerOperFlag.Default;
     private System.Drawing.Font mAltTTFFont = new System.Drawing.Font("Arial", 15f, System.Drawing.FontStyle.Regular);
-    private double mMouseWheelZoomScale = 1.2;
-    private string mLicVal = "";
     private gPoint mLastPoint = new gPoint();
-    private bool mEnableToolTips = true;
-    private bool mEnableUrls = true;
     private System.Windows.Forms.Keys mSelectionPreviewDownKey = System.Windows.Forms.Keys.Down;
     private System.Windows.Forms.Keys mSelectionPreviewUpKey = System.Windows.Forms.Keys.Up;
     private System.Windows.Forms.Keys mUrlActionKey = System.Windows.Forms.Keys.Control;
@@ -75,9 +58,6 @@ public sealed partial class vdDocument : vdBaseObject, IvdDocument, ISupportObje
     private gPoint mBasePoint = new gPoint();
     private bool mGripSnap = true;
     private bool mExplodeCustomObjectsOnSave = true;
-    private double mSketchDistance = 0.1;
-    private double mOffsetDistance = 0.1;
-    private double mCloudDistance = 1d;
     private bool mBhatchAutoDetectTexts = true;
     private double mActiveMTextLineSpacingFactor = 1d;
     private Stack<string> mCommandStringStack = new Stack<string>();
@@ -117,7 +97,7 @@ public sealed partial class vdDocument : vdBaseObject, IvdDocument, ISupportObje
         intializeNew &= MiviTro.Render.vdgl.Initialized;
         if (intializeNew)
             Init();
-        webscriptManager = new WebScript(this);
+        webscriptManager = new RenderFormats.JavaScriptObjectReader.WebScript(this);
     }
 
     /// <summary>True whether the document has been initialized</summary>
@@ -907,8 +887,8 @@ public sealed partial class vdDocument : vdBaseObject, IvdDocument, ISupportObje
                     // Viewports that do not share lists, or that use the document default when the
                     // document itself does not share, keep their own lists and are not told about
                     // the deletion.
-                    if (oViewport.ShareLists == vdDocument.ShareListsEnum.No) continue;
-                    if (oViewport.ShareLists == vdDocument.ShareListsEnum.DocumentDefault && this.ShareLists == vdDocument.ShareListsEnum.No)
+                    if (oViewport.ShareLists == vdDocument.ShareListsEnum.Off) continue;
+                    if (oViewport.ShareLists == vdDocument.ShareListsEnum.DocumentDefault && this.ShareLists == vdDocument.ShareListsEnum.Off)
                         continue;
 
                     irl = oViewport.Render as IRenderList;

@@ -19,18 +19,12 @@ using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.CommandActions;
 using MiviTro.Professional.ActionUtilities;
-using MiviTro.Professional.ObjGripActions;
-using MiviTro.LispEngine;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.PlugInManager;
-using MiviTro.FileSystem;
-using MiviTro.Exceptions;
-using MiviTro.Errors;
 
 namespace MiviTro.Professional.vdObjects
 {
     //------------------------------------vdDocument--------------------
-    public sealed partial class vdDocument : vdBaseObject, IvdDocument, IDisposable, Actions.ISupportObjectSnaps, MiviTro.Render.IDocumentProperties
+    public sealed partial class vdDocument : vdBaseObject, IvdDocument, IDisposable, MiviTro.Actions.ISupportObjectSnaps, MiviTro.Render.IDocumentProperties
     {
         #region Undo/Redo
         /// <summary>
@@ -536,25 +530,6 @@ namespace MiviTro.Professional.vdObjects
             set { mSortSelection = value; }
         }
 
-        /// <summary>
-        /// Used by blocks. Block contains a spalciel attribute called STD_LAYER_0
-        /// which controls the layer method of entities inside the block.
-        /// </summary>
-        public enum BlockStdLayerOperFlag
-        {
-            /// <summary>
-            /// Standard method is to set on to layer 0 that make all objects to take the active color specified from insert owner.
-            /// </summary>
-            DrawBlockOn = 0,
-            /// <summary>
-            /// Default operation, each object retains its layer and respects it.
-            /// </summary>
-            Default = 1,
-            /// <summary>
-            /// New method is to do not set block object on STD layer but to lepave to it the above method that applies.
-            /// </summary>
-            DrawObjectOn = 16
-        }
 
         private BlockStdLayerOperFlag mBlockStdLayerOper = BlockStdLayerOperFlag.Default;
         /// <summary>
@@ -580,21 +555,6 @@ namespace MiviTro.Professional.vdObjects
         }
 
 
-        /// <summary>
-        /// Used by blocks. Block contains a spalciel attribute called STD_LAYER_0
-        /// which controls the layer method of entities inside the block.
-        /// </summary>
-        public enum BlockColorOperEnum
-        {
-            /// <summary>
-            /// Standard method is to set on to layer 0 that make all objects to take the active color specified from insert owner.
-            /// </summary>
-            BlockColorOper = 0,
-            /// <summary>
-            /// New method is to do not set block object on STD layer but to lepave to it the above method that applies.
-            /// </summary>
-            ObjectColorOper = 1
-        }
         /// <summary>
         /// Get/Set the color method of entities inside blocks.
         /// </summary>
@@ -646,94 +606,8 @@ namespace MiviTro.Professional.vdObjects
             set { if (value == null) return; mAltTTFFont = value; }
         }
 
-        /// <summary>
-        /// Controls the method used when scaling inserted objects.
-        /// </summary>
-        public  enum InsUnitsEnum
-        {
-            /// <summary>
-            /// NoUnits.
-            /// </summary>
-            Unitless =0,
-            /// <summary>
-            /// Inches.
-            /// </summary>
-            Inches,
-            /// <summary>
-            /// Feet.
-            /// </summary>
-            Feet,    
-            /// <summary>
-            /// Miles.
-            /// </summary>
-            Miles,
-            /// <summary>
-            /// Millimeters.
-            /// </summary>
-            Millimeters,    
-            /// <summary>
-            /// Centimeters.
-            /// </summary>
-            Centimeters,    
-            /// <summary>
-            /// Meters
-            /// </summary>
-            Meters,   
-            /// <summary>
-            /// Kilometers.
-            /// </summary>
-            Kilometers,
-            /// <summary>
-            /// Microns
-            /// </summary>
-            Micrometer,
-            /// <summary>
-            /// MicroInches.
-            /// </summary>
-            MicroInches,  
-            /// <summary>
-            /// Mils.
-            /// </summary>
-            Mils,  
-            /// <summary>
-            /// Yards
-            /// </summary>
-            Yards,     
-            /// <summary>
-            /// Angstrom.
-            /// </summary>
-            Angstroms,     
-            /// <summary>
-            /// Nanometers.
-            /// </summary>
-            Nanometers,     
-            /// <summary>
-            /// Decimeters.
-            /// </summary>
-            Decimeters,     
-            /// <summary>
-            /// Decameters.
-            /// </summary>
-            Decameters,     
-            /// <summary>
-            /// HectoMeters.
-            /// </summary>
-            Hectometers,     
-            /// <summary>
-            /// Gigameters.
-            /// </summary>
-            Gigameters,     
-            /// <summary>
-            /// Astronomical Units.
-            /// </summary>
-            AstronomicalUnits,      
-            /// <summary>
-            /// Parsecs.
-            /// </summary>
-            Parsecs      
-        };
 
-        private InsUnitsEnum mInsUnits = InsUnitsEnum.Unitless;
+        internal InsUnitsEnum mInsUnits = InsUnitsEnum.Unspecified;
         /// <summary>
         /// <para>Get/Set a value used for scaling when inserting blocks from a drawing.</para>
         /// </summary>
@@ -914,7 +788,7 @@ namespace MiviTro.Professional.vdObjects
             set { this.mSketchDistance = value; }
         }
 
-        private ActionGetTranfromSelection.ScaleModeFlag mScaleMode = ActionGetTranfromSelection.ScaleModeFlag.Stretch;
+        private ActionGetTranfromSelection.ScaleModeFlag mScaleMode = ActionGetTranfromSelection.ScaleModeFlag.Default;
         /// <summary>
         /// Get/Set the way that user scale action is applied.
         /// </summary>
@@ -1149,7 +1023,7 @@ namespace MiviTro.Professional.vdObjects
         /// the current layout/model.
         /// </summary>
         [Browsable(false)]
-        public Control ActiveActionControl
+        public System.Windows.Forms.Control ActiveActionControl
         {
             get
             {
@@ -1172,7 +1046,7 @@ namespace MiviTro.Professional.vdObjects
         /// </remarks> 
         [Browsable(false)]
         [XmlIgnore]
-        public Control ActionControl
+        public System.Windows.Forms.Control ActionControl
         {
             // The control is held by the graphics context. The setter re-creates that context
             // rather than storing the control directly.
@@ -1185,7 +1059,7 @@ namespace MiviTro.Professional.vdObjects
                 {
                     // The old control has to be read before Create replaces it, or the change
                     // check at the end could never detect a switch.
-                    Control con = this.ActionControl;
+                    System.Windows.Forms.Control con = this.ActionControl;
                     Color backColor = this.ActiveLayOut.BkColorEx;
                     // An empty layout background falls back to the palette background, and only
                     // when a palette exists.
@@ -1207,7 +1081,7 @@ namespace MiviTro.Professional.vdObjects
             }
         }
 
-        private vdDocument.OpenFlagsEnum mOpenflags = OpenFlagsEnum.OpenNormal;
+        private vdDocument.OpenFlagsEnum mOpenflags = OpenFlagsEnum.None;
         /// <summary>
         /// Get/Set recover flags when opening a file to the document
         /// </summary>
@@ -1333,43 +1207,6 @@ namespace MiviTro.Professional.vdObjects
             }
         }
 
-        /// <summary>
-        /// <para>Used when checking if a vdLayer object is Locked.</para>
-        /// <para>If layer is locked will be not affected by methods that modifies entities.</para>
-        /// </summary>
-        /// <seealso cref="vdLayer"/>
-        public enum LockLayerMethodEnum
-        {
-            /// <summary>
-            /// Default method used by the most operations, used to control GetEntityInsideRect.
-            /// </summary>
-            Default = 1,
-            /// <summary>
-            /// Disables the hovering in objects on locked layers.
-            /// </summary>
-            DisableHovering = 2,
-            /// <summary>
-            /// By using this flag the object is taken into account for implementing user action like selection etc.
-            /// </summary>
-            EnableSelect = 4,
-            /// <summary>
-            /// By using this flag the object is drawn faded with the Document.LockLayerFadeEffect Value
-            /// </summary>
-            Fade = 8,
-            /// <summary>
-            /// By using this flag the object is drawn normally without faded effect
-            /// </summary>
-            Normal = 16,
-            /// <summary>
-            /// Disables the grip show in objects on locked layers.
-            /// </summary>
-            DisableGrips = 32,
-            DisableAuditObjects = 64,
-            /// <summary>
-            /// No operation takes effect for object that belongs to a locked layer.
-            /// </summary>
-            DisableAll = 0
-        }
         /// <summary>
         /// Get/Set a value representing how entities in Lock layers are used in methods.
         /// </summary>

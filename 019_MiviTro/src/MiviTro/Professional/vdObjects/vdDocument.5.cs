@@ -7,25 +7,16 @@ using System.Runtime.InteropServices;
 using System.Windows.Forms;
 using Microsoft.Win32;
 using MiviTro.Actions;
-using MiviTro.Function;
 using MiviTro.Geometry;
 using MiviTro.Professional.ActionUtilities;
 using MiviTro.Professional.Components;
-using MiviTro.Professional.ComponentUtilities;
-using MiviTro.Professional.ConstantsHolder;
-using MiviTro.Professional.Constraints;
-using MiviTro.Professional.Hooks;
-using MiviTro.Professional.IExtensionApplication;
-using MiviTro.Professional.InteractionServices;
 using MiviTro.Professional.PropertyList;
-using MiviTro.Professional.SpatialIndexService;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Render;
 using MiviTro.Serialize;
-using MiviTro.Serialize.InstallationID;
 using MiviTro.WinMessages;
 
 namespace MiviTro.Professional.vdObjects
@@ -35,7 +26,7 @@ namespace MiviTro.Professional.vdObjects
         /// <summary>
         /// Post a command as an action inside the document.
         /// </summary>
-        public void PostCommandActionString(Control control, string String)
+        public void PostCommandActionString(System.Windows.Forms.Control control, string String)
         {
             // On Windows the command is deferred through a posted window message so it is parsed
             // later by WndProc; on other platforms it goes into a queue instead.
@@ -126,7 +117,7 @@ namespace MiviTro.Professional.vdObjects
             }
         }
         [Obsolete("This method is no longer in used.Use vdDocument.ActionControl property instead.", false)]
-        internal void UpdateActionControl(Control control)
+        internal void UpdateActionControl(System.Windows.Forms.Control control)
         {
         }
         /// <summary>

@@ -9,9 +9,9 @@ namespace MiviTro.Professional.vdObjects
     using MiviTro.Professional.vdFigures;
     using MiviTro.Professional.vdPrimaries;
     using MiviTro.Serialize;
+    using Activator = MiviTro.Serialize.Activator;
     using MiviTro.Geometry;
     using MiviTro.Professional.UndoRedo;
-    using MiviTro.Professional.vdOthers;
     using MiviTro.Actions;
     using MiviTro.Render;
     using System.IO;
@@ -19,12 +19,9 @@ namespace MiviTro.Professional.vdObjects
     using MiviTro.Generics;
     using System.Collections.Generic;
     using MiviTro.Professional.Memory;
-    using MiviTro.Convert;
-    using MiviTro.Professional.vdActions;
     using System.Drawing.Imaging;
     using MiviTro.Professional.Constants;
     using MiviTro.Professional.Utilities;
-    using MiviTro.Professional.vdCollections.Systems;
     using System.Security.Cryptography;
 
     #region vdDocument
@@ -1022,7 +1019,7 @@ namespace MiviTro.Professional.vdObjects
                 for (int i = 0; i < 6; i++)
                     doc.Model.Entities.RemoveLast();
             }
-            foreach (var item in doc.LayOuts)
+            foreach (vdLayout item in doc.LayOuts)
             {
                 if (item.Entities.Count > 5)
                 {

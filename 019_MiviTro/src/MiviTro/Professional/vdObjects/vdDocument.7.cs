@@ -9,22 +9,15 @@ namespace MiviTro.Professional.vdObjects
 	using MiviTro.Actions;
 	using MiviTro.Geometry;
 	using MiviTro.Professional.Constants;
-	using MiviTro.Professional.PromptResult;
 	using MiviTro.Professional.Utilities;
-	using MiviTro.Professional.ConstrucObjects;
 	using MiviTro.Professional.vdCollections;
 	using MiviTro.Professional.vdFigures;
 	using MiviTro.Professional.vdPrimaries;
-	using MiviTro.Professional.vdSpaceObjects;
 	using MiviTro.Professional.UndoRedo;
-	using MiviTro.Professional.vdObjects.Json;
-	using MiviTro.Professional.vdTables.vdTableStyles;
 	using MiviTro.Render;
-	using MiviTro.Render.RenderFormats;
 	using MiviTro.Serialize;
 	using System.Windows.Forms;
 	using System.Text;
-	using MiviTro.Professional.InfoForms;
 	using ExportScriptFlags = vdDocument.ExportScriptFlags;
 
 	public sealed partial class vdDocument : vdBaseObject, IvdDocument, System.IDisposable, MiviTro.Actions.ISupportObjectSnaps, MiviTro.Render.IDocumentProperties
@@ -51,7 +44,7 @@ namespace MiviTro.Professional.vdObjects
 			else
 			{
 				int cEvl = MiviTro.Serialize.Activator.isevl;
-				if (!this.IsvalidVdrawWebFormat(filename) && testevl(0))
+				if (!IsvalidVdrawWebFormat(filename) && testevl(0))
 					return false;
 				if (!this.TopMostDocumet.IsvalidSaveFormat(filename))
 				{
@@ -112,7 +105,7 @@ namespace MiviTro.Professional.vdObjects
                             printer.LandScape = false;
                             printer.PrintAsAPIWhenPossible = !blockdefs || printer.IsEmfExport;
 
-                            printer.margins = new MiviTro.Professional.Utilities.MARGINS();
+                            printer.margins = new MiviTro.Professional.vdObjects.MARGINS();
                             // The paper is measured in hundredths of an inch, and the longer side
                             // gets ImageSaveSize pixels at the printer resolution. For example,
                             // with ImageSaveSize 1000, resolution 96 and dRatio 2, the width is
@@ -134,7 +127,7 @@ namespace MiviTro.Professional.vdObjects
                             haslandscpape = dRatio > 1;
                             printer.LandScape = haslandscpape;
                             printer.PrintAsAPIWhenPossible = true;
-                            printer.margins = new MiviTro.Professional.Utilities.MARGINS(25, 25, 25, 25);
+                            printer.margins = new MiviTro.Professional.vdObjects.MARGINS(25, 25, 25, 25);
                             // 827 x 1169 hundredths of an inch is an A4 sheet. LandScape, set just
                             // above, turns it when the window is wider than it is tall.
                             printer.paperSize = new System.Drawing.Rectangle(0, 0, 827, 1169);
@@ -154,7 +147,7 @@ namespace MiviTro.Professional.vdObjects
                     printer.UseDefaultPrinterBkColor = defaultBC;
                 }
 				else 
-					if (this.IsvalidVdrawWebFormat(filename))
+					if (IsvalidVdrawWebFormat(filename))
 					{
 						string[] exportedFiles;
 						success = this.ExportScript(filename, false, null, null, out exportedFiles);

@@ -8,9 +8,7 @@ namespace MiviTro.Professional.vdObjects
     using MiviTro.Professional;
     using MiviTro.Professional.ActionUtilities;
     using MiviTro.Professional.Constants;
-    using MiviTro.Professional.ControlObjects;
     using MiviTro.Professional.Exceptions;
-    using MiviTro.Professional.Legends;
     using MiviTro.Professional.Table;
     using MiviTro.Professional.Utilities;
     using MiviTro.Professional.vdCollections;
@@ -18,7 +16,6 @@ namespace MiviTro.Professional.vdObjects
     using MiviTro.Professional.vdPrimaries;
     using MiviTro.Render;
     using MiviTro.Serialize;
-    using MiviTro.Professional.TrueTypeFont;
     using System.IO;
 
     public sealed partial class vdDocument : vdBaseObject, IvdDocument, ISupportObjectSnaps, IDocumentProperties ,IDisposable
@@ -180,7 +177,7 @@ namespace MiviTro.Professional.vdObjects
                         {
                             if (_fileProperties != null)
                             {
-                                this.FileProperties.CopyFrom(_fileProperties, true);
+                                this.FileProperties.CopyFrom(_fileProperties);
                             }
                             ret = true;
                         }

@@ -9,38 +9,18 @@ using System.Security.Cryptography;
 using System.Threading;
 using System.Xml.Serialization;
 using MiviTro.Actions;
-using MiviTro.Counter;
-using MiviTro.Formats.Dxf;
 using MiviTro.Generics;
 using MiviTro.Geometry;
 using MiviTro.Professional.Actions;
 using MiviTro.Professional.ActionUtilities;
-using MiviTro.Professional.Browser;
-using MiviTro.Professional.Browser.HttpUtilities;
-using MiviTro.Professional.Browser.Serialize.GLTF;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Professional.Components;
-using MiviTro.Professional.Dialogs.Core;
 using MiviTro.Professional.Exceptions;
-using MiviTro.Professional.MemoryManager;
-using MiviTro.Professional.Obj;
 using MiviTro.Professional.Utilities;
-using MiviTro.Professional.vdBlocks;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
-using MiviTro.Professional.vdObjectSnaps;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.vdTextStyles;
-using MiviTro.Professional.vdUcsList;
-using MiviTro.Professional.vdUcsList.UcsDialogHelpers;
-using MiviTro.Professional.vdViewTable;
 using MiviTro.Render;
-using MiviTro.SelectionUtilities;
 using MiviTro.Serialize;
-using MiviTro.Tables.Dgn;
-using MiviTro.TextEditor;
-using MiviTro.vdFormUtilities;
-using MiviTro.Version;
 using MiviTro.WinMessages;
 using Clipboard = System.Windows.Forms.Clipboard;
 using Keys = System.Windows.Forms.Keys;
@@ -217,9 +197,7 @@ namespace MiviTro.Professional.vdObjects
         /// Static fields are shared by every document in the process, not kept per document.
         /// </summary>
         private static System.Collections.Generic.Dictionary<string, string> mPasswords = new Dictionary<string, string>();
-        private static MiviTro.Render.PickEntityMode mEntitySelectMode = MiviTro.Render.PickEntityMode.Auto;
-        private static bool mDisableZoomOnResize = false;
-        private static bool mBackupOnSave = false;
+        private bool mDisableZoomOnResize = false;
 
         private static MiviTro.Professional.Actions.ToolTipDisplayProps mToolTipDispProps = new MiviTro.Professional.Actions.ToolTipDisplayProps(MiviTro.Professional.Actions.ToolTipDisplayProps.JustifyFlag.Right_Top);
         private static MiviTro.Professional.Actions.ToolTipDisplayProps mPolarTrackDispProps = new MiviTro.Professional.Actions.ToolTipDisplayProps(MiviTro.Professional.Actions.ToolTipDisplayProps.JustifyFlag.Right_Bottom);
@@ -245,14 +223,10 @@ namespace MiviTro.Professional.vdObjects
         /// Definition of keys used for orbit action.
         /// </summary>
         private static vdDocument.KeyWithMouseStroke mOrbitActionKey = vdDocument.KeyWithMouseStroke.AltLeft;
-        private static byte mLockLayerFadeEffect = 0;
-        private static byte mXrefFadeEffect = 0;
 
         /// <summary>
         /// Settings of the Chamfer action.
         /// </summary>
-        private static MiviTro.Professional.vdObjects.vdDocument.ChamferSettingsClass mChamferSettings = new MiviTro.Professional.vdObjects.vdDocument.ChamferSettingsClass();
-        private static bool mEdgeExtendTrim = false;
         private static MiviTro.Professional.vdObjects.vdDocument.GroupGripsEnum mGroupGrips = GroupGripsEnum.AllEntities;
         private static MiviTro.Professional.vdObjects.vdDocument.ExtraGripsEnum mExtraGrips = ExtraGripsEnum.All;
 
@@ -260,7 +234,6 @@ namespace MiviTro.Professional.vdObjects
         /// Definition of keys used to navigate in walkthrough navigation
         /// </summary>
         private static MiviTro.Professional.vdObjects.vdDocument.WalkThroughKeysClass mWalkThroughKeys = new MiviTro.Professional.vdObjects.vdDocument.WalkThroughKeysClass();
-        private static string mGripMoveInVisibleTypes = "vdmtext";
 
         /// <summary>
         /// Class that stores the properties for the walkthrough navigation keys

@@ -469,7 +469,7 @@ namespace MiviTro.Professional.vdObjects
         {
             // replaceExist true maps to Redefine. False maps to DoNotMerge, which leaves existing
             // entries unchanged.
-            return MergeTables(document, mergeLayouts, (replaceExist ? MergeTablesFlags.Redefine : MergeTablesFlags.DoNotMerge));
+            return MergeTables(document, mergeLayouts, (replaceExist ? MergeTablesFlags.Redefine : MergeTablesFlags.KeepExisting));
         }
 
 
@@ -498,7 +498,7 @@ namespace MiviTro.Professional.vdObjects
                     thislayer.Deleted = false;
                     // Default entries of this document are never redefined or duplicated, whatever
                     // the flags. An existing entry is always undeleted, even with DoNotMerge.
-                    if (mergeflags != MergeTablesFlags.DoNotMerge && !Layers.IsDefault(thislayer))
+                    if (mergeflags != MergeTablesFlags.KeepExisting && !Layers.IsDefault(thislayer))
                     {
                         if (mergeflags == MergeTablesFlags.Redefine)
                             thislayer.MatchProperties(layer, this);
@@ -525,7 +525,7 @@ namespace MiviTro.Professional.vdObjects
                 if (thisblock != null)
                 {
                     thisblock.Deleted = false;
-                    if (mergeflags != MergeTablesFlags.DoNotMerge && !Blocks.IsDefault(thisblock))
+                    if (mergeflags != MergeTablesFlags.KeepExisting && !Blocks.IsDefault(thisblock))
                     {
                         if (mergeflags == MergeTablesFlags.Redefine)
                             thisblock.MatchProperties(block, this);
@@ -551,7 +551,7 @@ namespace MiviTro.Professional.vdObjects
                 if (thistextstyle != null)
                 {
                     thistextstyle.Deleted = false;
-                    if (mergeflags != MergeTablesFlags.DoNotMerge && !TextStyles.IsDefault(thistextstyle))
+                    if (mergeflags != MergeTablesFlags.KeepExisting && !TextStyles.IsDefault(thistextstyle))
                     {
                         if (mergeflags == MergeTablesFlags.Redefine)
                             thistextstyle.MatchProperties(textstyle, this);
@@ -577,7 +577,7 @@ namespace MiviTro.Professional.vdObjects
                 if (thisdimstyle != null)
                 {
                     thisdimstyle.Deleted = false;
-                    if (mergeflags != MergeTablesFlags.DoNotMerge && !DimStyles.IsDefault(thisdimstyle))
+                    if (mergeflags != MergeTablesFlags.KeepExisting && !DimStyles.IsDefault(thisdimstyle))
                     {
                         if (mergeflags == MergeTablesFlags.Redefine)
                             thisdimstyle.MatchProperties(dimstyle, this);
@@ -603,7 +603,7 @@ namespace MiviTro.Professional.vdObjects
                 if (thislinetype != null)
                 {
                     thislinetype.Deleted = false;
-                    if (mergeflags != MergeTablesFlags.DoNotMerge && !LineTypes.IsDefault(thislinetype))
+                    if (mergeflags != MergeTablesFlags.KeepExisting && !LineTypes.IsDefault(thislinetype))
                     {
                         if (mergeflags == MergeTablesFlags.Redefine)
                             thislinetype.MatchProperties(linetype, this);
@@ -628,7 +628,7 @@ namespace MiviTro.Professional.vdObjects
                 if (thishatch != null)
                 {
                     thishatch.Deleted = false;
-                    if (mergeflags != MergeTablesFlags.DoNotMerge && !HatchPatterns.IsDefault(thishatch))
+                    if (mergeflags != MergeTablesFlags.KeepExisting && !HatchPatterns.IsDefault(thishatch))
                     {
                         if (mergeflags == MergeTablesFlags.Redefine)
                             thishatch.MatchProperties(hatch, this);
@@ -656,7 +656,7 @@ namespace MiviTro.Professional.vdObjects
                     thisimgdef.Deleted = false;
                     // Image definitions have no default check, so a matching image is always
                     // redefined or duplicated as the flags say.
-                    if (mergeflags != MergeTablesFlags.DoNotMerge)
+                    if (mergeflags != MergeTablesFlags.KeepExisting)
                     {
                         if (mergeflags == MergeTablesFlags.Redefine)
                             thisimgdef.MatchProperties(imgdef, this);
@@ -682,7 +682,7 @@ namespace MiviTro.Professional.vdObjects
                 if (thismultilinestyle != null)
                 {
                     thismultilinestyle.Deleted = false;
-                    if (mergeflags != MergeTablesFlags.DoNotMerge && !MultilineStyles.IsDefault(thismultilinestyle))
+                    if (mergeflags != MergeTablesFlags.KeepExisting && !MultilineStyles.IsDefault(thismultilinestyle))
                     {
                         if (mergeflags == MergeTablesFlags.Redefine)
                             thismultilinestyle.MatchProperties(multilinestyle, this);

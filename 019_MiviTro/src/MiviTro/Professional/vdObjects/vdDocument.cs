@@ -8,7 +8,6 @@ using System.Runtime.InteropServices;
 using MiviTro.Geometry;
 using MiviTro.Professional.ActionUtility;
 using MiviTro.Professional.ActionUtilities;
-using MiviTro.Professional.Command;
 using MiviTro.Professional.CommandActions;
 using MiviTro.Professional.Components;
 using MiviTro.Professional.Constants;
@@ -23,8 +22,6 @@ using MiviTro.Professional.Table;
 using MiviTro.Render;
 using MiviTro.Serialize;
 
-using RenderFormats;
-using MiviTro.Professional.CommandLine;
 using MiviTro.Actions;
 
 namespace MiviTro.Professional.vdObjects
@@ -63,28 +60,20 @@ namespace MiviTro.Professional.vdObjects
 		internal bool mbFreezeFilterActionPoint = false;
 		vdViewCube mScreenBlock = null;
 		internal bool mIsOnPaint = false;
-		private bool mEnableAutoFocus = false;
-		private bool mDisableShowPrinterPaper = false;
 		private bool mExtendedDeletedCheck = false;
 		MiviTro.Render.vdRender mActivePureDrawEntities = null;
 
 
-		internal InsUnitsEnum mInsUnits = InsUnitsEnum.Inches;
-		bool mDisableRedraw = false;
 
 		internal bool mIsXrefFileNotFound = false;
 		internal bool mNeedXrefReload = false;
 
-		bool mDisableXrefLoad = false;
 		bool mEnableDimTextHeightStyleOverride = false;
 
-		vdOpenSaveDialog mOpenSaveDlg = new vdOpenSaveDialog();
+		vdOpenSaveDialog mOpenSaveDlg;
 
 		[MiviTro.Serialize.IgnoreFromObjectWalker()]
 		private MiviTro.Professional.vdPrimaries.vdLayout mActiveLayOut;
-		private OpenFlagsEnum mOpenflags;
-		private bool mIsModified;
-		private bool mKeepAttributeHeight;
 		private MiviTro.Serialize.Activator mActivator;
 		private UrlActionMouseEnum mUrlActionMouse;
 		private bool mFreezeActions;
@@ -130,8 +119,6 @@ namespace MiviTro.Professional.vdObjects
 		private MiviTro.Professional.vdCollections.vdSelections mSelections;
 		private VdConstGripBlock mGripBlock;
 		private MiviTro.Professional.ActionUtilities.vdCommandAction mCommandAction;
-		private double mFilletRadius;
-		private MiviTro.Professional.CommandActions.ActionGetTranfromSelection.ScaleModeFlag mScaleMode;
 		private MiviTro.Professional.vdCollections.vdMultilineStyles mMultiLineStyles;
 		[MiviTro.Serialize.IgnoreFromObjectWalker()]
 		private MiviTro.Professional.vdPrimaries.vdMultilineStyle mActiveMLineStyle;
@@ -139,9 +126,7 @@ namespace MiviTro.Professional.vdObjects
 		private MiviTro.Professional.vdFigures.vdMText.LineSpaceFlag mActiveMTextLineSpacing;
 		private MiviTro.Professional.vdFigures.vdPolyline.PLineDrawFlags mPLineDrawFlag;
 		private bool mIsDisposed;
-		private bool mSortGripWindowSelection;
 		internal bool IsGripWindowSelection;
-		private bool mSortSelection;
 		private MiviTro.Geometry.OsnapMode mOsnapModeVisibilty;
 		[MiviTro.Serialize.IgnoreFromObjectWalker()]
 		private MiviTro.Professional.Table.vdTables mUserTables;

@@ -4,7 +4,6 @@ using System.Drawing;
 using System.IO;
 using System.Windows.Forms;
 using MiviTro.Actions;
-using MiviTro.ExceptionHandler;
 using MiviTro.Geometry;
 using MiviTro.Render;
 using MiviTro.Serialize;
@@ -14,8 +13,6 @@ using MiviTro.Professional.Utilities;
 using MiviTro.Professional.Memory;
 using MiviTro.Professional.ActionUtilities;
 using MiviTro.Professional.Constants;
-using vdCommandLine = MiviTro.Professional.Utilities.vdCommandLine;
-using exptool = MiviTro.Projects;
 
 namespace MiviTro.Professional.vdObjects
 {
@@ -85,7 +82,7 @@ namespace MiviTro.Professional.vdObjects
         /// Updates the entire view.
         /// </summary>
         /// <param name="doitNow">Specifies whether the invalidation should occur immediately or be queued for later processing.</param>
-        public void Redraw(bool doitNow)
+        public void Redraw(bool doitNow = false)
         {
             ActiveLayOut.Render.Invalidate(doitNow);
         }
@@ -268,13 +265,13 @@ namespace MiviTro.Professional.vdObjects
             // listed once in first-seen order.
             System.Collections.Generic.Dictionary<string, string> uniques = new System.Collections.Generic.Dictionary<string, string>(new vdCollections.vdStringEqualityComparer());
 
-            foreach (vdPrimaries.vdPrimary pr in list)
+            foreach (vdObjects.vdPrimary pr in list)
             {
                 if (pr.XPropertiesRef == null)
                     continue;
                 // Proxy figures also give the properties of the figures they explode into, ahead
                 // of their own.
-                if (pr is Serialize.IvdProxyFigure)
+                if (pr is MiviTro.Serialize.IvdProxyFigure)
                 {
                     vdEntities creatures = ((pr as vdPrimaries.vdFigure).Explode() as vdEntities);
                     if (creatures == null)
@@ -482,7 +479,7 @@ namespace MiviTro.Professional.vdObjects
                     this.mUserTables = new MiviTro.Professional.Table.vdTables();
                     this.mUserTables.InternalSetOwner(null);
                     this.mUserTables.SetDocument(this, true);
-                    this.mActivator = Serialize.vdproActivator.CreateActivator(this);
+                    this.mActivator = vdproActivator.CreateActivator(this);
                     this.mNotes = new vds_notes();
                     this.mNotes.InternalSetOwner(this);
                     this.mNotes.SetDocument(this, true);
@@ -597,7 +594,7 @@ namespace MiviTro.Professional.vdObjects
 
             HatchPatterns.AddDefaults();
             if (mActiveHatchProperties == null)
-                mActiveHatchProperties = new MiviTro.Professional.vdFigures.vdHatchProperties();
+                mActiveHatchProperties = new MiviTro.Professional.vdObjects.vdHatchProperties();
             ActiveHatchProperties.SetDocument(this, false);
 
             Layers.InitDefaults(this);
@@ -633,7 +630,7 @@ namespace MiviTro.Professional.vdObjects
 
             if (this.mActivePenColor == null)
             {
-                this.mActivePenColor = new MiviTro.Professional.vdPrimaries.vdColor();
+                this.mActivePenColor = new MiviTro.Professional.vdObjects.vdColor();
                 this.mActivePenColor.ByLayer = true;
             }
             mActivePenColor.SetDocument(this, false); 
@@ -685,7 +682,7 @@ namespace MiviTro.Professional.vdObjects
 			mActivePenWidth = 0;
 			mActivehickness = 0;
             if (mActivePenColor == null)
-                mActivePenColor = new vdPrimaries.vdColor();
+                mActivePenColor = new vdObjects.vdColor();
             mActivePenColor.SetDocument(this, false);
             mActivePenColor.ByLayer = true;
 			mLastPoint = new gPoint();
@@ -871,7 +868,7 @@ namespace MiviTro.Professional.vdObjects
             {
                 value = str.Trim();
                 value = value.TrimEnd(Path.DirectorySeparatorChar);
-                value = Serialize.Activator.ValidateFilenamePath(value);
+                value = MiviTro.Serialize.Activator.ValidateFilenamePath(value);
                 if (value == "")
                     continue;
                 if (sr.Contains(value, true) == true)
@@ -893,7 +890,7 @@ namespace MiviTro.Professional.vdObjects
         }
         internal bool FindFile(string filename, out string retFileName,bool ReturnFromExistingListIfExist, bool searchResourcesDirectory)
         {
-            filename = Serialize.Activator.ValidateFilenamePath(filename);
+            filename = MiviTro.Serialize.Activator.ValidateFilenamePath(filename);
             retFileName = filename;
             // Null, empty, invalid-path and extension-less names fail at once and are never
             // cached.
@@ -977,7 +974,7 @@ namespace MiviTro.Professional.vdObjects
                 if (searchResourcesDirectory == true)
                 {
                     paths += ";";
-                    paths += Serialize.Activator.GetResourcesDirectory();
+                    paths += MiviTro.Serialize.Activator.GetResourcesDirectory();
                 }
                 paths += ";";
                 paths += vdGlobals.GetDirectoryName(this.FileName);
@@ -993,9 +990,9 @@ namespace MiviTro.Professional.vdObjects
                 {
                     filename = filename.ToLower(System.Globalization.CultureInfo.InvariantCulture);
                     paths += ";";
-                    paths += Serialize.Activator.GetAssemplyPath() + "Schemas/";
+                    paths += MiviTro.Serialize.Activator.GetAssemplyPath() + "Schemas/";
                     paths += ";";
-                    paths += Serialize.Activator.GetInstallationPath() + "Schemas/";
+                    paths += MiviTro.Serialize.Activator.GetInstallationPath() + "Schemas/";
                 }           
                 paths = GetClearSupportPath(paths);
                 ret = vdGlobals.GetExistingFullPathName(filename, out retFileName, paths, "", "",LoadLocalNetworkFilesTimeout);

@@ -18,6 +18,7 @@ namespace MiviTro.Professional.vdObjects
     [ComVisible(true), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(IvdMappedImage)), Guid("74C2BDBA-704A-447f-8B54-4E803BB06A98")]
     public sealed class vdMappedImage : vdBaseObject , IVDSerialise, ICloneable, IBindMappedImage, IvdMappedImage
     {
+        public const string classname = "vdMappedImage";
         // Fields
         private bool mDeleted;
         private Matrix mMaterialMatrix;

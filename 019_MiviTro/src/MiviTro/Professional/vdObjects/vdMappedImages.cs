@@ -20,6 +20,7 @@ namespace MiviTro.Professional.vdObjects
      Editor(typeof(vdCollectionDialogEditorNOSorted), typeof(UITypeEditor)), MiviTro.Serialize.GlobalizedCategory("Collections")]
     public sealed class vdMappedImages : vdBaseObject , IEnumerable, IvdMappedImages
     {
+        public const string classname = "vdMappedImages";
         // Fields
         private vdArray<vdMappedImage> m_items = new vdArray<vdMappedImage>();
 

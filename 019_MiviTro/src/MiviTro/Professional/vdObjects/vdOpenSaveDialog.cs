@@ -6,9 +6,7 @@ using MiviTro.Professional.Utilities;
 using System.Security.Permissions;
 using MiviTro.Professional.Dialogs;
 using System.Globalization;
-using MiviTro.ConvertVdr;
 using MiviTro.Geometry;
-using MiviTro.ExDialogs;
 using System.Drawing;
 
 namespace MiviTro.Professional.vdObjects
@@ -329,7 +327,7 @@ namespace MiviTro.Professional.vdObjects
 		///</param>
 		/// <returns></returns>
 		[UIPermission(SecurityAction.Demand, Window = UIPermissionWindow.AllWindows)]
-		public object GetOpenFileName(Control control, short DefExt, string FileName, short MultiSelect, string mfilter)
+		public object GetOpenFileName(System.Windows.Forms.Control control, short DefExt, string FileName, short MultiSelect, string mfilter)
 		{
 			string filter = "";
 			// Only an empty string selects the built-in list. Any other value is used as given.
@@ -350,7 +348,7 @@ namespace MiviTro.Professional.vdObjects
 			dlg.Multiselect = (MultiSelect == 1);
 			bool isPreViewDialog = true;
 			// The preview dialog is used only on a real Windows NT platform. Elsewhere the plain
-			// dialog is shown through FenberelDialogs.
+			// dialog is shown through VdrawDialogs.
 			if (Environment.OSVersion.Platform != PlatformID.Win32NT || !WinMessages.Kernel32.IsWindowsPlatform) //this is no WINDOWS dialog.
 				isPreViewDialog = false;
 			if (isPreViewDialog)
@@ -360,7 +358,7 @@ namespace MiviTro.Professional.vdObjects
 				result = d.ShowDialogExt(dlg, control);
 			}
 			else
-				result = FenberelDialogs.ShowDialog(dlg, mDocument, control);
+				result = VdrawDialogs.ShowDialog(dlg, mDocument, control);
 
 			if (result == DialogResult.OK)
 			{
@@ -401,7 +399,7 @@ namespace MiviTro.Professional.vdObjects
 		/// <param name="control">[in] Control that owns the window to display the current dialog box.</param>
 		///<returns></returns>
 		[UIPermission(SecurityAction.Demand, Window = UIPermissionWindow.AllWindows)]
-		public string GetOpenImageFile(Control control)
+		public string GetOpenImageFile(System.Windows.Forms.Control control)
 		{
 			string filter = GetOpenDlgFilterRasterFormats();
 
@@ -421,7 +419,7 @@ namespace MiviTro.Professional.vdObjects
 				result = d.ShowDialogExt(dlg, control);
 			}
 			else
-				result = FenberelDialogs.ShowDialog(dlg, mDocument, control);
+				result = VdrawDialogs.ShowDialog(dlg, mDocument, control);
 
 			if (result == DialogResult.OK)
 				return dlg.FileName;
@@ -436,7 +434,7 @@ namespace MiviTro.Professional.vdObjects
 		///<param name="version">Out parameter, contains the format version</param>
 		///<returns>The filename selected from the user</returns>
 		[UIPermission(SecurityAction.Demand, Window = UIPermissionWindow.AllWindows)]
-		public string GetSaveImageDialog(Control control, string defaultFileName, out string version)
+		public string GetSaveImageDialog(System.Windows.Forms.Control control, string defaultFileName, out string version)
 		{
 			version = "";
 			SaveFileDialog dlg = new SaveFileDialog();
@@ -469,7 +467,7 @@ namespace MiviTro.Professional.vdObjects
 			// This puts the working directory back after the dialog closes, so choosing a folder
 			// does not change later relative paths.
 			dlg.RestoreDirectory = true;
-			if (FenberelDialogs.ShowDialog(dlg, mDocument, control) != DialogResult.OK) return null;
+			if (VdrawDialogs.ShowDialog(dlg, mDocument, control) != DialogResult.OK) return null;
 			string[] versions = filter.Split('?');
 			if (dlg.FilterIndex > 0 && dlg.FilterIndex <= versions.Length)
 				version = versions[dlg.FilterIndex - 1].Trim();
@@ -484,7 +482,7 @@ namespace MiviTro.Professional.vdObjects
 		///<param name="version">Out parameter, contains the format version (eg DWG12,DXF2007)</param>
 		///<returns>The filename selected from the user</returns>
 		[UIPermission(SecurityAction.Demand, Window = UIPermissionWindow.AllWindows)]
-		public string GetSaveFileName(Control control, string defaultFileName, out string version)
+		public string GetSaveFileName(System.Windows.Forms.Control control, string defaultFileName, out string version)
 		{
 			version = "";
 			SaveFileDialog dlg = new SaveFileDialog();
@@ -512,7 +510,7 @@ namespace MiviTro.Professional.vdObjects
 			}
 
 			dlg.RestoreDirectory = true;
-			if (FenberelDialogs.ShowDialog(dlg, mDocument, control) != DialogResult.OK) return null;
+			if (VdrawDialogs.ShowDialog(dlg, mDocument, control) != DialogResult.OK) return null;
 			string[] versions = filter.Split('?');
 			// versions[0] is the whole filter text before the first '?', so the 1-based
 			// FilterIndex maps straight onto the token list. For example, FilterIndex 1 gives

@@ -19,6 +19,7 @@ namespace MiviTro.Professional.vdObjects
      Editor(typeof(vdCollectionDialogEditorNOSorted), typeof(UITypeEditor)), MiviTro.Serialize.GlobalizedCategory("Collections")]
     public sealed class vdPalette : vdBaseObject , System.Collections.IEnumerable, IvdPalette, IItemTypeCollection
     {
+        public const string classname = "vdPalette";
         // Fields
         private Color mBackground;
 

@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.ComponentModel;
 using System.Runtime.InteropServices;
 using System.Windows.Forms;
@@ -226,6 +226,15 @@ namespace MiviTro.Professional.vdObjects
 		}
 
         /// <summary>
+        /// Copy all the properties of the from object to this, keeping this object's document
+        /// (a free object takes the document of from).
+        /// </summary>
+		public void MatchProperties(vdPrimary from)
+		{
+			MatchProperties(from, null);
+		}
+
+        /// <summary>
         /// Copy all the properties of the from object to this
         /// </summary>
         /// <param name="from"></param>
@@ -328,7 +337,7 @@ namespace MiviTro.Professional.vdObjects
                 mXProperties.SetDocument(document, isDocumentUnregister);
             return true;
         }
-        internal virtual void UpdateActionControl(Control control)
+        internal virtual void UpdateActionControl(System.Windows.Forms.Control control)
         { 
         }
         public override void InitializeProperties()

@@ -1,4 +1,3 @@
-using MiviTro.Professional.Interfaces;
 using System.Runtime.InteropServices;
 using System.Collections;
 

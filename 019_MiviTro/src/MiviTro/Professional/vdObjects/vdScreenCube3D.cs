@@ -318,7 +318,7 @@ namespace MiviTro.Professional.vdObjects
 					if (!mZoomExtentsOnViewChange)
 						view.ViewSize = vs;
 					var arg = new ViewCubeClickArgs(doc.ViewCube,
-										 userid, ReferenceEquals(fig, Cube) ? CubePickItemTypeFlag.cube : CubePickItemTypeFlag.compass, view);
+										 userid, ReferenceEquals(fig, Cube) ? CubePickItemTypeFlag.Cube : CubePickItemTypeFlag.Compass, view);
 					doc.RaiseViewCubeClick(arg);
 					// Handlers of the ViewCube click event can cancel the change before it is
 					// applied.
@@ -502,7 +502,7 @@ namespace MiviTro.Professional.vdObjects
 			{
 				if (textstyle != null)
 					return textstyle;
-				string textnormal = Serialize.GlobalizedDictionary.Dictionary["CUBE_FONT"];
+				string textnormal = MiviTro.Serialize.GlobalizedDictionary.Dictionary["CUBE_FONT"];
 				// The lookup hands back the key itself when no translation exists, so the default
 				// text style is used instead.
 				if (textnormal == "CUBE_FONT")
@@ -516,6 +516,7 @@ namespace MiviTro.Professional.vdObjects
 		}
 		internal class cube3d : vdFigure
 		{
+		    public const string classname = "cube3d";
 			const double VectorEquality = 0.25;
 			public const double boxsize = 1;
 			public const double textthickPercent = .02;
@@ -794,7 +795,7 @@ namespace MiviTro.Professional.vdObjects
 					var srender = render as RenderSelect;
 					vdRender.DrawStatus stat = render.StatusDraw;
 					stat = render.PushDrawFigureList(this);
-					if (stat == vdRender.DrawStatus.Continue)
+					if (stat == vdRender.DrawStatus.Successed)
 					{
 						int id = -1;
 						drawface(render, new gPoint(0, 0, 1), new Vector(0, 0, 1), new Vector(1, 0, 0)
@@ -872,6 +873,7 @@ namespace MiviTro.Professional.vdObjects
 		}
 		internal class compass : vdFigure
 		{
+		    public const string classname = "compass";
 			const int nSegments = 64;
 			const byte transparency = 127;
 			static Color basecolorWhiteBk = Color.FromArgb(192, 192, 192);
@@ -970,8 +972,8 @@ namespace MiviTro.Professional.vdObjects
 						a -= step;
 					}
 					mhatch = new MiviTro.DrawElements.grHatch();
-					mhatch.Elements.AddItem(new MiviTro.DrawElements.grPLine(ptsout));
-					mhatch.Elements.AddItem(new MiviTro.DrawElements.grPLine(ptsin));
+					mhatch.Childs.AddItem(new MiviTro.DrawElements.grPLine(ptsout));
+					mhatch.Childs.AddItem(new MiviTro.DrawElements.grPLine(ptsin));
 					return mhatch;
 				}
 			}
@@ -983,7 +985,7 @@ namespace MiviTro.Professional.vdObjects
 					var srender = render as RenderSelect;
 					vdRender.DrawStatus stat = render.StatusDraw;
 					stat = render.PushDrawFigureList(this);
-					if (stat == vdRender.DrawStatus.Continue)
+					if (stat == vdRender.DrawStatus.Successed)
 					{
 						var zw = render.EnableDepthBufferWrite(false);
 						// Id 4 is the ring. It is highlighted only in screen renders when hovered,

@@ -60,7 +60,7 @@ namespace MiviTro.Professional.vdObjects
             {
                 // PickId is resolved against the cube for CUBE and against the compass for every
                 // other item type.
-                if (PickItemType == CubePickItemTypeFlag.CUBE)
+                if (PickItemType == CubePickItemTypeFlag.Cube)
                     return sender.screencube.Cube.ViewPick(PickId);
                 return sender.screencube.Compass.ViewPick(PickId);
             }
@@ -85,6 +85,7 @@ namespace MiviTro.Professional.vdObjects
     [TypeConverter(typeof(vdBaseObjectExpandableObjectConverter))]
     public class vdViewCube : vdBaseObject, IvdViewCube ,IDisposable
     {
+        public const string classname = "vdViewCube";
         vdScreenCube3D mscreencube;
 
         /// <summary>

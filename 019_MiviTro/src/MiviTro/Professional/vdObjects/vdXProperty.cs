@@ -24,6 +24,7 @@ namespace MiviTro.Professional.vdObjects
 	[Guid("907FF432-9BDB-4E00-BD3B-0277F481C3C0")]
     public class vdXProperty : vdBaseObject, ICloneable, IvdDeleted, IvdXProperty
 	{
+        public const string classname = "vdXProperty";
         /// <summary>
         /// Bit flags, so several transform kinds can be combined on one value. Transformby compares
         /// TransformID for exact equality with single members, so a combined value moves only

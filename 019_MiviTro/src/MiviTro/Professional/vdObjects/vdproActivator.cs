@@ -5,19 +5,17 @@ using System.Reflection;
 using MiviTro.Serialize;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
-using resource = MiviTro.Serialize.CustomResource;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Geometry;
 using MiviTro.Render;
 using MiviTro.DrawElements;
 using System.Drawing;
 using System.Windows.Forms;
-using MiviTro.Render.RenderSelect;
 using MiviTro.Professional.Constants;
 
 namespace MiviTro.Professional.vdObjects
 {
-    internal class vdproActivator : Activator, IObjectsSerialization
+    internal class vdproActivator : MiviTro.Serialize.Activator, IObjectsSerialization
     {
         public enum ProxyType
         {
@@ -732,7 +730,7 @@ namespace MiviTro.Professional.vdObjects
             return file;
         }
 
-        internal static Activator CreateActivator(vdDocument document)
+        internal static MiviTro.Serialize.Activator CreateActivator(vdDocument document)
         {
             vdproActivator activator = new vdproActivator();
             activator.mDocument = document;

@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.ComponentModel;
 using System.Runtime.Serialization.Formatters;
 using MiviTro.Geometry;
@@ -14,8 +14,6 @@ using MiviTro.Professional.vdFigures;
 using MiviTro.Render;
 using MiviTro.Professional.Exceptions;
 using static MiviTro.Professional.vdObjects.vdDocument;
-using MiviTro.Serialize.Services;
-using MiviTro.Professional.Delegates;
 
 namespace MiviTro.Professional.vdPrimaries 
 {
@@ -313,6 +311,7 @@ namespace MiviTro.Professional.vdPrimaries
 	   void AddCurentZoomToHistory();
 	   void AddCurentZoomToHistory(string commandid);
 	   vdSectionClips AppliedSections();
+	   Box GetExtents();
 	   void ZoomAll();
 	   void ZoomExtents();
 	   void ZoomScale(double scalefactor);

@@ -1,6 +1,5 @@
 using System;
 using System.ComponentModel;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Serialize;
@@ -142,6 +141,7 @@ namespace MiviTro.Professional.vdPrimaries
     [System.Runtime.InteropServices.GuidAttribute ("8C0087A2-5FCB-42A2-9BAE-DECC53C4DC57")]
     public sealed class vdLineType : vdPrimary, IvdLineType
     {
+        public const string classname = "vdLineType";
         #region Members
         /// <summary>
         /// This holds the render-side linetype. DrawMethod, Segments and IsDPIScale read and write
@@ -387,7 +387,7 @@ namespace MiviTro.Professional.vdPrimaries
                     // Only segments with a shape flag and a grTextStyle2 shape style lead to a
                     // text style dependency. The walk stops as soon as the searched object is
                     // found.
-                    if (segment.Flag != LineTypeSegment.LtFlags.LT_NONE &&
+                    if (segment.Flag != LineTypeSegment.LineTypeElementType.Dot &&
                         segment.ShapeStyle != null &&
                         segment.ShapeStyle is grTextStyle2)
                     {
@@ -693,6 +693,7 @@ namespace MiviTro.Professional.vdPrimaries
     [System.Runtime.InteropServices.GuidAttribute ("47E3E2A4-A90F-4bff-98A5-011D57F2CDD9")]
     public class vdMultilineStyle : vdPrimary, IvdMultilineStyle, ICompareHash
     {
+        public const string classname = "vdMultilineStyle";
         #region Members
         string mName;
         string mDescription;

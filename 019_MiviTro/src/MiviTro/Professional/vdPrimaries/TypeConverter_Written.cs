@@ -12,7 +12,6 @@ using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Professional.Utilities;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.MatrixHelpers;
 using MiviTro.Professional.vdObjects;
 namespace MiviTro.Professional.vdPrimaries
 {

@@ -6,7 +6,6 @@ using System.Drawing.Design;
 using System.Windows.Forms;
 using MiviTro.Render;
 using MiviTro.Serialize;
-using MiviTro.Professional.ConstantsConversion;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Utilities;
 
@@ -60,7 +59,7 @@ namespace MiviTro.Professional.vdPrimaries
             if (this.mOwner == null || this.mOwner.Document == null)
                 return base.FindTTFName(name);
             // The document's TTF list resolves the name, falling back to DefaultTTFName.
-            return this.mOwner.Document.GetTTFFonts().GetValue(name, true, this.DefaultTTFName);
+            return this.mOwner.Document.GetTTFFonts().GetValue(name, true, grTextStyle.DefaultTTFName);
         }
         protected override String FindFile(string fileName)
         {

@@ -4,15 +4,12 @@ using System.Collections.Generic;
 using MiviTro.Render;
 using MiviTro.Serialize;
 using MiviTro.Professional.vdPrimaries;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Professional.Utilities;
 using MiviTro.Professional.PropertyList;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Exceptions;
-using MiviTro.Serialize.ObjectModel;
-using MiviTro.Professional.Rendering;
 using System.Runtime.InteropServices;
 using System.ComponentModel;
 using MiviTro.Professional.vdFigures;
@@ -33,6 +30,7 @@ namespace MiviTro.Professional.vdPrimaries
 	[Guid("9A10165B-5166-44EC-89A1-38AF03542932")]
 	public sealed class vdBlock : vdPrimary, IvdBlock, IvdPrimary, IvdObject, IvdBaseObject, IBaseObject, IComparable, ICompareHash
 	{
+	    public const string classname = "vdBlock";
 		#region Private Data
 
 		/// <summary>
@@ -253,7 +251,7 @@ namespace MiviTro.Professional.vdPrimaries
 				if (doc != null) blockinsunits = doc.InsUnits;
 				// A Unitless value on either side means no conversion, so the scale is 1.0. With
 				// no document, both sides are the block's own unit and the ratio is also 1.0.
-				if (inums == vdDocument.InsUnitsEnum.Unitless || blockinsunits == vdDocument.InsUnitsEnum.Unitless) return 1.0;
+				if (inums == vdDocument.InsUnitsEnum.Unspecified || blockinsunits == vdDocument.InsUnitsEnum.Unspecified) return 1.0;
 				try
 				{
 					// Ratio of the block's unit factor to the document's unit factor, both looked

@@ -10,8 +10,6 @@ using MiviTro.Professional.Exceptions;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.VectorObjects;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Professional.vdFigures;
 
 namespace MiviTro.Professional.vdPrimaries
@@ -24,6 +22,7 @@ namespace MiviTro.Professional.vdPrimaries
 	[ComVisible(true), ClassInterface(ClassInterfaceType.AutoDispatch), ComDefaultInterface(typeof(IvdDimstyle)), Guid("98EFFCD0-4DDB-4F53-B26A-23B679FF648A")]
 	public sealed class vdDimstyle : vdPrimary, IvdDimstyle, IComparable, ICompareHash
 	{
+	    public const string classname = "vdDimstyle";
 		private string mName;
 		[IgnoreFromObjectWalker]
 		private vdBlock mArrowBlock;

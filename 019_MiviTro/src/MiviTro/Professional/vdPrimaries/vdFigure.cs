@@ -17,7 +17,6 @@ namespace MiviTro.Professional.vdPrimaries
     using MiviTro.Professional.vdFigures;
     using MiviTro.Professional.vdObjects;
     using MiviTro.Render;
-    using MiviTro.Render.RenderFormats;
     using MiviTro.Serialize;
 
     /// <summary>
@@ -1356,7 +1355,7 @@ namespace MiviTro.Professional.vdPrimaries
                 if (!Document.RaiseOnFigureDrawGrips(this, render))
                 {
                     gPoints gPs = this.GetGripPoints();
-                    bool isInGroup = InGroup() && Document.GroupGrips != vdDocument.GroupGripsEnum.None;
+                    bool isInGroup = InGroup() && Document.GroupGrips != vdDocument.GroupGripsEnum.AllEntities;
                     if (isInGroup)
                         render.PushPenstyle(render.GlobalProperties.GroupGripColor, 0);
 
@@ -1879,7 +1878,7 @@ namespace MiviTro.Professional.vdPrimaries
             {
                 hideInvisible = false;
             }
-            else if (!(render is PdfRender) && !(fig is MiviTro.Professional.vdFigures.vdInsert) && !(this is MiviTro.Professional.vdFigures.vdInsert) && (Layer != null && !Layer.On))
+            else if (!(render is RenderFormats.PdfRender) && !(fig is MiviTro.Professional.vdFigures.vdInsert) && !(this is MiviTro.Professional.vdFigures.vdInsert) && (Layer != null && !Layer.On))
             {
                 hideInvisible = true;
             }
@@ -1889,7 +1888,7 @@ namespace MiviTro.Professional.vdPrimaries
             vdRender.DrawStatus retval = render.PushDrawFigureList(this);
             if (hideInvisible) return vdRender.DrawStatus.Failed;
             if (!RaiseOnDraw(render))
-                return vdRender.DrawStatus.UserCancel;
+                return vdRender.DrawStatus.Break;
             return retval;
         }
 

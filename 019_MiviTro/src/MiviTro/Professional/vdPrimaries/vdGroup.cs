@@ -17,6 +17,7 @@ namespace MiviTro.Professional.vdPrimaries
 		[InteropServices.Guid("191EF2BF-0EEF-42eb-8B69-C0C44C6C5B62")]
     public class vdGroup : vdObjects.vdPrimary, IEnumerable, MiviTro.Generics.IItemTypeCollection,vdCollections.IvdObjectCollectionAddItem, IvdGroup
     {
+        public const string classname = "vdGroup";
         string mName;
         string mDescription;
         bool mHighLight;
@@ -38,12 +39,12 @@ namespace MiviTro.Professional.vdPrimaries
         /// <summary>
         /// a vdArray object that contains all the vdFigure objects that belong to the vdGroup
         /// </summary>
-        [Serialize.IgnoreFromObjectWalker]
+        [MiviTro.Serialize.IgnoreFromObjectWalker]
         MiviTro.Generics.vdArray<vdFigure> mList = new Generics.vdArray<vdFigure>();
         /// <summary>
         /// a Dictionary used to find quickly if a vdFigure is in the Group
         /// </summary>
-        [Serialize.IgnoreFromObjectWalker]
+        [MiviTro.Serialize.IgnoreFromObjectWalker]
         Dictionary<int, object> mdictionary = new Dictionary<int, object>();
 
         bool mSelectable = true;

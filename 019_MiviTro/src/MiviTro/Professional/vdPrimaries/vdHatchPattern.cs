@@ -5,7 +5,6 @@ using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Exceptions;
 using MiviTro.Serialize;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.PluginData;
 using MiviTro.Professional.Utilities;
 
 namespace MiviTro.Professional.vdPrimaries
@@ -128,6 +127,7 @@ namespace MiviTro.Professional.vdPrimaries
     [InteropServices.Guid("115DC71B-CEDB-4C70-8DC2-E143974710F3")]
     public sealed class vdHatchPattern : vdPrimary, IvdHatchPattern
     {
+        public const string classname = "vdHatchPattern";
         public override void Dispose()
         {
             base.Dispose();
@@ -154,7 +154,7 @@ namespace MiviTro.Professional.vdPrimaries
         /// <summary>
         /// Define the property data of vdHatchPattern object.
         /// </summary>
-        [Serialize.IgnoreFromObjectWalker]
+        [MiviTro.Serialize.IgnoreFromObjectWalker]
         internal grPattern mgrPattern = new grPattern();
         bool mVisibleOnForms = true;
 
@@ -170,7 +170,7 @@ namespace MiviTro.Professional.vdPrimaries
         /// Get/Set the name of the vdHatchPattern object.
         /// </summary>
         [GlobalizedCategory("Misc"), GlobalizedDisplayName("Name"), GlobalizedDescription("Get/Set the name of the vdHatchPattern object.")]
-        [Serialize.ScriptSerialize]
+        [MiviTro.Serialize.ScriptSerialize]
         public string Name
         {
             get
@@ -214,7 +214,7 @@ namespace MiviTro.Professional.vdPrimaries
         /// Get/Set the PatternLines of the object.
         /// </summary>
         [GlobalizedCategory("Misc"), GlobalizedDisplayName("PatternLines"), GlobalizedDescription("Get/Set the Pattern Lines of the object.")]
-        [Serialize.ScriptSerialize]
+        [MiviTro.Serialize.ScriptSerialize]
         public grPatternLines PatternLines
         {
             get { return mgrPattern._patterns; }

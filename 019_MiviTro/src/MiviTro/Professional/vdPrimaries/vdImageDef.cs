@@ -9,7 +9,6 @@ using MiviTro.Geometry;
 using System.Runtime.InteropServices;
 using MiviTro.Professional.vdObjects;
 using System.ComponentModel;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Render;
 using MiviTro.Professional.Exceptions;
 
@@ -22,9 +21,10 @@ namespace MiviTro.Professional.vdPrimaries
     [ComVisible(true)]
     [ClassInterface(ClassInterfaceType.None)]
     [ComDefaultInterface(typeof(IvdImageDef))]
-    [TypeConverter(typeof(MiviTro.Professional.ComponentModel.ImageDefTypeConverter))]
+    [TypeConverter(typeof(ImageDefTypeConverter))]
     public sealed class vdImageDef : vdPrimary, IvdImageDef, ICompareHash
     {
+        public const string classname = "vdImageDef";
         #region Private members
 
         private String mName = "unknown";

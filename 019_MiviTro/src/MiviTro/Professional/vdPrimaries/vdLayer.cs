@@ -126,6 +126,7 @@ namespace MiviTro.Professional.vdPrimaries
     [ComDefaultInterface(typeof(IvdLayer)), Guid("5D3EBE9F-C953-4115-BEB6-4D5260B93404")]    
 	public sealed class vdLayer : vdPrimary, IvdLayer, IgrLayer, IComparable
 	{
+	    public const string classname = "vdLayer";
         private bool mFrozen;
         private bool mLock;
         private string mDescription;

@@ -3,7 +3,6 @@ using System.Collections;
 using System.Collections.Generic;
 using MiviTro.Geometry;
 using MiviTro.Render;
-using MiviTro.Professional.memDB;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.Exceptions;
@@ -24,6 +23,7 @@ namespace MiviTro.Professional.vdPrimaries
     [Guid("8E60D4F8-E4A6-4c42-AD34-A59B8DA76DEB")]
     public class vdLayersFilter : vdPrimary, IEnumerable, IvdLayersFilter
     {
+        public const string classname = "vdLayersFilter";
         #region Constructors
 
         public vdLayersFilter()

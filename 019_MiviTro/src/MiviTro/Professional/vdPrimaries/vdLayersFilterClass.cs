@@ -18,6 +18,7 @@ namespace MiviTro.Professional.vdPrimaries
     [Guid("F09AB623-B783-454a-9BB3-F8CE98ED8BB0")]
     public class vdLayersFilterClass : IvdLayersFilterClass, IVDSerialise
     {
+        public const string classname = "vdLayersFilterClass";
 
         public vdLayersFilterClass()
         {

@@ -3,7 +3,6 @@ using System.Collections;
 using System.Collections.Generic;
 using MiviTro.Geometry;
 using MiviTro.Render;
-using MiviTro.Professional.memDB;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.Exceptions;
@@ -25,6 +24,7 @@ namespace MiviTro.Professional.vdPrimaries
     [Guid("48ADF486-8E1C-43b9-89ED-DE9F0251F441")]
     public class vdLayersGroup : vdPrimary, IEnumerable, IvdLayersGroup
     {
+        public const string classname = "vdLayersGroup";
         #region Constructors
 
         public vdLayersGroup()

@@ -25,6 +25,7 @@ namespace MiviTro.Professional.vdPrimaries
         MiviTro.Actions.IBaseActionContainer,
         MiviTro.Render.Ilayout
 	{
+	    public const string classname = "vdLayout";
         /// <summary>
         /// Pairs a handle with a depth so that a list of entries can be sorted by depth.
         /// </summary>

@@ -12,12 +12,10 @@ using MiviTro.Actions;
 using MiviTro.Serialize;
 using MiviTro.Professional.ActionUtility;
 using MiviTro.Professional.vdObjects;
-using MiviTro.Professional.ObjMng;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.Exceptions;
 using vdStringArray = System.Collections.Specialized.StringCollection;
 using RenterSelectObjectArray = MiviTro.Render.RenderSelect.RenterSelectObjectArray;
-using MiviTro.Professional.vdValue;
 using System.Runtime.InteropServices;
 using System.Xml.Serialization;
 
@@ -232,7 +230,7 @@ namespace MiviTro.Professional.vdPrimaries
                 return;
             if ((args.Sender.ValueTypeProp & BaseAction.valueType.OBJECTSELECT) != BaseAction.valueType.OBJECTSELECT)
                 return;
-            MiviTro.Professional.vdFigures.vdFigure selectedEntity = args.MouseOverEntity as MiviTro.Professional.vdFigures.vdFigure;
+            MiviTro.Professional.vdPrimaries.vdFigure selectedEntity = args.MouseOverEntity as MiviTro.Professional.vdPrimaries.vdFigure;
             if (selectedEntity != null)
             {
                 selectedEntity.MouseLeave(this, args);
@@ -478,7 +476,7 @@ namespace MiviTro.Professional.vdPrimaries
         {
             if (args.Sender == null)
                 return;
-            MiviTro.Professional.vdFigures.vdFigure ent = args.MouseOverEntity as MiviTro.Professional.vdFigures.vdFigure;
+            MiviTro.Professional.vdPrimaries.vdFigure ent = args.MouseOverEntity as MiviTro.Professional.vdPrimaries.vdFigure;
             if (ent != null)
             {
                 ent.MouseDoubleClick(this, args);
@@ -488,7 +486,7 @@ namespace MiviTro.Professional.vdPrimaries
         {
             if (args.Sender == null)
                 return;
-            MiviTro.Professional.vdFigures.vdFigure ent = args.MouseOverEntity as MiviTro.Professional.vdFigures.vdFigure;
+            MiviTro.Professional.vdPrimaries.vdFigure ent = args.MouseOverEntity as MiviTro.Professional.vdPrimaries.vdFigure;
             if (ent != null)
             {
                 ent.MouseDown(this, args);
@@ -498,7 +496,7 @@ namespace MiviTro.Professional.vdPrimaries
         {
             if (args.Sender == null)
                 return;
-            MiviTro.Professional.vdFigures.vdFigure ent = args.MouseOverEntity as MiviTro.Professional.vdFigures.vdFigure;
+            MiviTro.Professional.vdPrimaries.vdFigure ent = args.MouseOverEntity as MiviTro.Professional.vdPrimaries.vdFigure;
             if (ent != null)
             {
                 ent.MouseUp(this, args);
@@ -566,7 +564,7 @@ namespace MiviTro.Professional.vdPrimaries
                     // refused and the hover is cleared.
                     if (figure != args.MouseOverEntity)
                     {
-                        MiviTro.Professional.vdFigures.vdFigure ent = args.MouseOverEntity as MiviTro.Professional.vdFigures.vdFigure;
+                        MiviTro.Professional.vdPrimaries.vdFigure ent = args.MouseOverEntity as MiviTro.Professional.vdPrimaries.vdFigure;
                         if (ent != null)
                         {
                             ent.MouseLeave(this, args);
@@ -593,10 +591,10 @@ namespace MiviTro.Professional.vdPrimaries
                         args.EntityDrawStatus = vdRender.DrawStatus.Failed;
                 }
             }
-            // Osnap markers are drawn only on moves with no button held, when the mouse logic is
-            // OSNAP_MOUSE_MOVE, or always on a touch screen.
+            // Osnap markers are drawn only on moves with no button held, when the mouse logic is the
+            // default one, or always on a touch screen.
             if (BsupportOsnaps)
-                if (((BaseAction.MouseLogic == BaseAction.valueType.OSNAP_MOUSE_MOVE) && (args.MouseArgs.Button == MouseButtons.None)) || BaseAction.IsTouchScreen)
+                if (((BaseAction.MouseLogic == MouseLogicActionEnum.Default) && (args.MouseArgs.Button == MouseButtons.None)) || BaseAction.IsTouchScreen)
                 {
                     TestDrawOsnaps(args.Sender, args.IsIdle);
                 }
@@ -613,7 +611,7 @@ namespace MiviTro.Professional.vdPrimaries
                 vdRenderGlobalProperties.SelectionPreviewFlags selRender = IsSelectionPreview(theAction);
                 if ((selRender & vdRenderGlobalProperties.SelectionPreviewFlags.ON) != 0)
                 {
-                    MiviTro.Professional.vdFigures.vdFigure ent = theAction.MouseArgs.MouseOverEntity as MiviTro.Professional.vdFigures.vdFigure;
+                    MiviTro.Professional.vdPrimaries.vdFigure ent = theAction.MouseArgs.MouseOverEntity as MiviTro.Professional.vdPrimaries.vdFigure;
                     if (ent != null)
                     {
                         // The highlight draw can be cut short by messages. A timer handler
@@ -707,7 +705,7 @@ namespace MiviTro.Professional.vdPrimaries
             int index = KeepBaseAction ? 1 : 0;
             while (Actions.Count > index)
                 ActionRemoveLast(true);
-            foreach (MiviTro.Professional.vdFigures.vdFigure fig in Entities)
+            foreach (MiviTro.Professional.vdPrimaries.vdFigure fig in Entities)
             {
                 if (fig is vdViewport)
                     ((vdViewport)fig).ActionRemoveAll(KeepBaseAction);

@@ -9,19 +9,12 @@ using MiviTro.Serialize;
 using MiviTro.Actions;
 using MiviTro.Render;
 using MiviTro.Professional.Actions;
-using MiviTro.Professional.ImageProcessing;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.DxfEntities;
 using MiviTro.Professional.Utilities;
-using MiviTro.Professional.Component;
 using MiviTro.Professional.Exceptions;
-using MiviTro.vdUndo;
-using MiviTro.WinMessages.Mouse;
 using MiviTro.WinMessages;
-using MiviTro.WinMessages.MsgLoop;
-using MiviTro.Professional.Printing;
 
 namespace MiviTro.Professional.vdPrimaries
 {
@@ -368,7 +361,7 @@ namespace MiviTro.Professional.vdPrimaries
 
         public void EnsureControl(object sender)
         {
-            Control ctrl = sender as Control;
+            System.Windows.Forms.Control ctrl = sender as System.Windows.Forms.Control;
             // The action control is rebound when there is none, when a different control sends the
             // message, or when the sender's size no longer matches the render. The rebind is
             // skipped while any render is drawing.
@@ -377,7 +370,7 @@ namespace MiviTro.Professional.vdPrimaries
             {
                 if (!(this.Render as MiviTro.Render.MultiRender).IsAnyStarted())
                 {
-                    UpdateActionControl(sender as Control);
+                    UpdateActionControl(sender as System.Windows.Forms.Control);
                 }
             }
             // The timer runs only while a control is linked and the document has no ActionControl
@@ -439,7 +432,7 @@ namespace MiviTro.Professional.vdPrimaries
             action.WndProc(m);
         }
 
-        public void Paint(Control control, PaintEventArgs e)
+        public void Paint(System.Windows.Forms.Control control, PaintEventArgs e)
         {
             // The lock on the control, together with the mIsOnPaint flag, keeps paints from
             // overlapping. A paint that arrives during another one draws nothing.
@@ -490,7 +483,7 @@ namespace MiviTro.Professional.vdPrimaries
                     if (this.Render.GraphicsContext.NeedRedraw)
                     {
                         this.Render.GraphicsContext.ApplyRenderQuality(Document.RenderingQuality);
-                        this.Render.GraphicsContext.MemoryGraphics.Clip = new Region(rec);
+                        this.Render.GraphicsContext.MemoryGraphics.Clip = new System.Drawing.Region(rec);
                         this.Render.IvalidateRect = rec;
                         dr = this.Draw(Render, this.Render.GraphicsContext.MemoryGraphics, this.Render.GraphicsContext.MemoryBitmap, true, this.Document.MeterProgress.RaiseOnPaint);
 

@@ -112,7 +112,7 @@ namespace MiviTro.Professional.vdPrimaries
 			BaseAction Action = GetActionForWindowMessage(sender, MessageType.MouseEnter, e);
 			if (Action == null)
 				return;
-			Control control = ActiveActionRender.control;
+			System.Windows.Forms.Control control = ActiveActionRender.control;
 			if (Document.EnableAutoFocus && control != null && !control.Focused)
 				control.Focus();
 			Action.MouseEnter();
@@ -315,7 +315,7 @@ namespace MiviTro.Professional.vdPrimaries
 			bool ortho = false;
 			orthoPoint = RealWorldToRealUCSPoint(cursorpos,Document.MouseElevation);
 			Action.HasPointZValue = ( Document.MouseElevation != 0  );
-			if (!IsPerspectiveActive && Action.FixPointLocation!= BaseAction.FixPointLocationEnum.Normal)
+			if (!IsPerspectiveActive && Action.FixPointLocation!= BaseAction.FixPointLocationEnum.None)
 			{
 				// The reference point is in user coordinates; while waiting for a point it is
 				// dropped unless the action asks for REFPOINT.
@@ -352,7 +352,7 @@ namespace MiviTro.Professional.vdPrimaries
 
 		
 		
-		public void Resize(Control control)
+		public void Resize(System.Windows.Forms.Control control)
 		{
 			if (control == null) return;
 			// Zero-sized controls (e.g. minimized) are ignored so ViewSize is never scaled by a

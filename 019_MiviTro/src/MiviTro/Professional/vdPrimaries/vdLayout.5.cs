@@ -12,13 +12,9 @@ using MiviTro.Render;
 using MiviTro.Professional;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdObjects;
-using MiviTro.Professional.vdObjectValidators;
-using MiviTro.Professional.ObjectSnapping;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.dException;
 using MiviTro.Professional.Utilities;
-using MiviTro.Professional.xDxfCode;
 
 namespace MiviTro.Professional.vdPrimaries
 {
@@ -26,11 +22,6 @@ namespace MiviTro.Professional.vdPrimaries
     /// <para>vdLayout implements vdLayout Class.</para>
     /// This class represents a Layout which can host figures.
     /// </summary>
-    [System.Runtime.InteropServices.ClassInterface(ClassInterfaceType.None)]
-    [System.Runtime.InteropServices.ComDefaultInterface(typeof(IvdLayout))]
-    [System.Runtime.InteropServices.ComVisible(true)]
-    [System.Runtime.InteropServices.Guid("10A6351D-965C-4391-8AA7-E81C8E63B2E8")]
-    [System.ComponentModel.TypeConverter(typeof(LayoutTypeConverter))]
     public partial class vdLayout : vdPrimary, IvdLayout
     {
         #region layoutvisuals

@@ -13,20 +13,13 @@ using MiviTro.Professional.Constants;
 using MiviTro.Geometry;
 using MiviTro.Render;
 using MiviTro.Professional.UndoRedo;
-using MiviTro.Professional.PropertyCategories;
 using System.Runtime.InteropServices.ComTypes;
 using System.Drawing.Design;
-using MiviTro.Professional.grRenders;
 using System.Drawing;
 using static MiviTro.Professional.vdPrimaries.vdLayout;
 
 namespace MiviTro.Professional.vdPrimaries
 {
-    [TypeConverter(typeof(LayoutTypeConverter))]
-    [ComVisible(true)]
-    [ClassInterface(ClassInterfaceType.None)]
-    [ComDefaultInterface(typeof(IvdLayout))]
-    [Guid("10A6351D-965C-4391-8AA7-E81C8E63B2E8")]
     public partial class vdLayout : vdPrimary, IInvalidate, IvdLayout
     {
         #region Grip Concept
@@ -207,7 +200,7 @@ namespace MiviTro.Professional.vdPrimaries
         /// Draws the letter label for the X axis as two crossing lines, offset by twice the size so
         /// it sits clear of the arrow tip.
         /// </summary>
-        static void DrawAxis_Xstr(vdRender.vdRender render, double size)
+        static void DrawAxis_Xstr(vdRender render, double size)
         {
             Matrix matr = new Matrix();
             matr.TranslateMatrix(0, size * 2, 0);
@@ -225,7 +218,7 @@ namespace MiviTro.Professional.vdPrimaries
         /// Draws the Y axis label as three lines from a common centre, offset by twice the size
         /// along x.
         /// </summary>
-        static void DrawAxis_Ystr(vdRender.vdRender render, double size)
+        static void DrawAxis_Ystr(vdRender render, double size)
         {
             Matrix matr = new Matrix();
             matr.TranslateMatrix(size * 2, 0, 0);
@@ -244,7 +237,7 @@ namespace MiviTro.Professional.vdPrimaries
         /// Draws the Z axis label as a three-stroke polyline, offset by twice the size along both x
         /// and y.
         /// </summary>
-        static void DrawAxis_Zstr(vdRender.vdRender render, double size)
+        static void DrawAxis_Zstr(vdRender render, double size)
         {
             Matrix matr = new Matrix();
             matr.TranslateMatrix(size * 2, size * 2, 0);
@@ -270,7 +263,7 @@ namespace MiviTro.Professional.vdPrimaries
         /// then a four-sided pyramid head for the last third. With length 30 and width 5 the shaft
         /// is 2 units wide and runs to z = 20, and the head is 10 wide with its apex at z = 30.
         /// </summary>
-        static void DrawAxis1(vdRender.vdRender render, double _width, double length)
+        static void DrawAxis1(vdRender render, double _width, double length)
         {
             double xpixel = _width * 2.0 / 5.0;
             // The shaft is kept at least one pixel wide so it does not vanish at small widths.
@@ -291,7 +284,7 @@ namespace MiviTro.Professional.vdPrimaries
             pnts.Add(new gPoint(points[1].x, points[1].y, points[1].z + apoleamount));
             pnts.Add(new gPoint(points[1]));
             pnts.makeClosed();
-            render.DrawSolidPolygon(null, pnts, vdRender.vdRender.PolygonType.Simple);
+            render.DrawSolidPolygon(null, pnts, vdRender.PolygonType.Simple);
 
             pnts = new gPoints();
             pnts.Add(new gPoint(points[1]));
@@ -299,7 +292,7 @@ namespace MiviTro.Professional.vdPrimaries
             pnts.Add(new gPoint(points[2].x, points[2].y, points[2].z + apoleamount));
             pnts.Add(new gPoint(points[2]));
             pnts.makeClosed();
-            render.DrawSolidPolygon(null, pnts, vdRender.vdRender.PolygonType.Simple);
+            render.DrawSolidPolygon(null, pnts, vdRender.PolygonType.Simple);
 
             pnts = new gPoints();
             pnts.Add(new gPoint(points[2]));
@@ -307,7 +300,7 @@ namespace MiviTro.Professional.vdPrimaries
             pnts.Add(new gPoint(points[3].x, points[3].y, points[3].z + apoleamount));
             pnts.Add(new gPoint(points[3]));
             pnts.makeClosed();
-            render.DrawSolidPolygon(null, pnts, vdRender.vdRender.PolygonType.Simple);
+            render.DrawSolidPolygon(null, pnts, vdRender.PolygonType.Simple);
 
             pnts = new gPoints();
             pnts.Add(new gPoint(points[3]));
@@ -315,7 +308,7 @@ namespace MiviTro.Professional.vdPrimaries
             pnts.Add(new gPoint(points[0].x, points[0].y, points[0].z + apoleamount));
             pnts.Add(new gPoint(points[0]));
             pnts.makeClosed();
-            render.DrawSolidPolygon(null, pnts, vdRender.vdRender.PolygonType.Simple);
+            render.DrawSolidPolygon(null, pnts, vdRender.PolygonType.Simple);
 
 
             //pyramid''
@@ -331,27 +324,27 @@ namespace MiviTro.Professional.vdPrimaries
             pnts.Add(new gPoint(points[1]));
             pnts.Add(new gPoint(apole));
             pnts.makeClosed();
-            render.DrawSolidPolygon(null, pnts, vdRender.vdRender.PolygonType.Simple);
+            render.DrawSolidPolygon(null, pnts, vdRender.PolygonType.Simple);
             pnts = new gPoints();
             pnts.Add(new gPoint(points[1]));
             pnts.Add(new gPoint(points[2]));
             pnts.Add(new gPoint(apole));
             pnts.makeClosed();
-            render.DrawSolidPolygon(null, pnts, vdRender.vdRender.PolygonType.Simple);
+            render.DrawSolidPolygon(null, pnts, vdRender.PolygonType.Simple);
             pnts = new gPoints();
             pnts.Add(new gPoint(points[2]));
             pnts.Add(new gPoint(points[3]));
             pnts.Add(new gPoint(apole));
             pnts.makeClosed();
-            render.DrawSolidPolygon(null, pnts, vdRender.vdRender.PolygonType.Simple);
+            render.DrawSolidPolygon(null, pnts, vdRender.PolygonType.Simple);
             pnts = new gPoints();
             pnts.Add(new gPoint(points[3]));
             pnts.Add(new gPoint(points[0]));
             pnts.Add(new gPoint(apole));
             pnts.makeClosed();
-            render.DrawSolidPolygon(null, pnts, vdRender.vdRender.PolygonType.Simple);
+            render.DrawSolidPolygon(null, pnts, vdRender.PolygonType.Simple);
         }
-        public void DrawCCSAxis(vdRender.vdRender render,
+        public void DrawCCSAxis(vdRender render,
                                   bool DrawXAxis, bool DrawYaxis, bool DrawZaxis,
                                   bool DrawStrings,
                                   System.Drawing.Color XAxisColor,
@@ -364,7 +357,7 @@ namespace MiviTro.Professional.vdPrimaries
                              YAxisColor,
                              ZAxisColor, showUserCS, showOnOrigin, render.GlobalProperties.CSAxisWidthScaled, render.GlobalProperties.CSAxisSizeScaled);
         }
-        public void DrawCCSAxis(vdRender.vdRender render,
+        public void DrawCCSAxis(vdRender render,
                                   bool DrawXAxis, bool DrawYaxis, bool DrawZaxis,
                                   bool DrawStrings,
                                   System.Drawing.Color XAxisColor,
@@ -377,7 +370,7 @@ namespace MiviTro.Professional.vdPrimaries
                 user2world = new Matrix(Document.User2WorldMatrix);
             DrawCCSAxis(user2world, render, DrawXAxis, DrawYaxis, DrawZaxis, DrawStrings, render.Palette.Forground, XAxisColor, YAxisColor, ZAxisColor, showUserCS, showOnOrigin, axiswidth, axislength);
         }
-        public void DrawCCSAxis(vdRender.vdRender render,
+        public void DrawCCSAxis(vdRender render,
                                   bool DrawXAxis, bool DrawYaxis, bool DrawZaxis,
                                   bool DrawStrings, System.Drawing.Color StringsColor,
                                   System.Drawing.Color XAxisColor,
@@ -390,7 +383,7 @@ namespace MiviTro.Professional.vdPrimaries
             DrawCCSAxis(user2world, render, DrawXAxis, DrawYaxis, DrawZaxis, DrawStrings, StringsColor, XAxisColor, YAxisColor, ZAxisColor, showUserCS, showOnOrigin, axiswidth, axislength);
         }
         internal static void DrawCCSAxis(Matrix user2world,
-                                  vdRender.vdRender render,
+                                  vdRender render,
                                   bool DrawXAxis, bool DrawYaxis, bool DrawZaxis,
                                   bool DrawStrings, System.Drawing.Color StringsColor,
                                   System.Drawing.Color XAxisColor,
@@ -408,10 +401,10 @@ namespace MiviTro.Professional.vdPrimaries
             bool oldcolorBuffValue = render.EnableColorBuffer(true);
             bool oldtextureValue = render.EnableTexture(false);
 
-            vdRender.vdRender.PolygonModeEnum oldPolygonMode = render.PolygonMode;
-            render.PolygonMode = vdRender.vdRender.PolygonModeEnum.FILL;
-            vdRender.vdRender.ColorDisplay color = render.ColorPalette;
-            render.ColorPalette = vdRender.vdRender.ColorDisplay.TrueColor;
+            vdRender.PolygonModeEnum oldPolygonMode = render.PolygonMode;
+            render.PolygonMode = vdRender.PolygonModeEnum.FILL;
+            vdRender.ColorDisplay color = render.ColorPalette;
+            render.ColorPalette = vdRender.ColorDisplay.TrueColor;
 
             var ul = render.UpperLeft;
             var wd = render.World2Pixelmatrix;
@@ -607,7 +600,7 @@ namespace MiviTro.Professional.vdPrimaries
         /// <param name="XAxisColor">Color of the x axis.</param>
         /// <param name="YAxisColor">Color of the y axis.</param>
         /// <param name="ZAxisColor">Color of the z axis.</param>
-        public void DrawCCSAxis(vdRender.vdRender render,
+        public void DrawCCSAxis(vdRender render,
                                   bool DrawXAxis, bool DrawYaxis, bool DrawZaxis,
                                   bool DrawStrings,
                                   System.Drawing.Color XAxisColor,

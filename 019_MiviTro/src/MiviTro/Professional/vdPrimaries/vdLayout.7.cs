@@ -10,8 +10,6 @@ using MiviTro.Generics;
 using MiviTro.Professional.Actions;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdCollections;
-using MiviTro.Professional.GripObjects;
-using MiviTro.Professional.MthTools;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Exceptions;
@@ -79,7 +77,7 @@ namespace MiviTro.Professional.vdPrimaries
 		/// Get/Set a value representing if the axis will be drawn.
 		/// </summary>
 		[NeedRefresh()]
-		[GlobalizedCategoryAttribute("View")]
+		[GlobalizedCategory("View")]
 		[GlobalizedDisplayName("ShowUCSAxis")]
 		[GlobalizedDescription("Get/Set a value representing if the axis will be drawn.")]
 		public bool ShowUCSAxis

@@ -1,4 +1,4 @@
-using System;
+﻿using System;
 using System.Drawing;
 using System.ComponentModel;
 using System.Diagnostics.CodeAnalysis;
@@ -6,11 +6,8 @@ using MiviTro.Serialize;
 using MiviTro.Actions;
 using MiviTro.Geometry;
 using MiviTro.Professional.Actions;
-using MiviTro.Professional.ComponentModel;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.Interfaces;
 using MiviTro.Professional.Memory;
-using MiviTro.Professional.vdActions;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Exceptions;
@@ -19,10 +16,6 @@ using MiviTro.Professional.Dialogs;
 using MiviTro.Professional.PropertyList;
 using MiviTro.Professional.UndoRedo;
 using MiviTro.Render;
-using MiviTro.Render.Exceptions;
-using MiviTro.Render.RenderSelect;
-using MiviTro.Render.vdDrawines;
-using MiviTro.Render.vdPagesize;
 
 namespace MiviTro.Professional.vdPrimaries
 {
@@ -589,14 +582,14 @@ namespace MiviTro.Professional.vdPrimaries
       vdFigure selEnt = item.Outer() as vdFigure;
       if (selEnt == null)
         return null;
-      // Objects on a locked layer are rejected only when the lock method is Select. An object with
-      // no layer is never rejected here.
-      if (lm == vdDocument.LockLayerMethodEnum.Select && selEnt.Layer != null && selEnt.Layer.Lock)
+      // Objects on a locked layer are rejected only when the lock method does not enable adding
+      // them to selections. An object with no layer is never rejected here.
+      if ((lm & vdDocument.LockLayerMethodEnum.EnableAddToSelections) == 0 && selEnt.Layer != null && selEnt.Layer.Lock)
         return null;
 
       // The filter event is raised only for a defined filter. A true result from the handler
       // excludes the figure.
-      if (filter != Constants.VdConstFilterFig.vdUndefined && Document.RaiseOnFilterFigure(this, filter, selEnt))
+      if (filter != Constants.VdConstFilterFig.FILTERFIG_NONE && Document.RaiseOnFilterFigure(this, filter, selEnt))
         return null;
 
       return selEnt;
@@ -647,10 +640,10 @@ namespace MiviTro.Professional.vdPrimaries
           continue;
 
         // This is the inverse of the lock rule in FilterSelectedObject. An item is kept unless
-        // Select locking applies and its layer is locked.
-        if (lockmethod != vdDocument.LockLayerMethodEnum.Select || selEnt.Layer == null || !selEnt.Layer.Lock)
+        // the lock method does not enable adding to selections and its layer is locked.
+        if ((lockmethod & vdDocument.LockLayerMethodEnum.EnableAddToSelections) != 0 || selEnt.Layer == null || !selEnt.Layer.Lock)
         {
-          if (filter != Constants.VdConstFilterFig.vdUndefined && Document.RaiseOnFilterFigure(this, filter, selEnt))
+          if (filter != Constants.VdConstFilterFig.FILTERFIG_NONE && Document.RaiseOnFilterFigure(this, filter, selEnt))
             continue;
 
           outarray.AddItem(item);

@@ -2,19 +2,16 @@ using System;
 using System.Drawing;
 using System.Drawing.Design;
 using System.Windows.Forms.Design;
-using MiviTro.Errors;
 using MiviTro.Geometry;
 using MiviTro.Professional;
 using MiviTro.Professional.ActionUtilities;
 using MiviTro.Professional.Actions;
 using MiviTro.Professional.Constants;
-using MiviTro.Professional.Interfaces;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
 using MiviTro.Render;
-using MiviTro.Render.RenderSelect;
 using MiviTro.Serialize;
 using MiviTro.WinMessages;
 using MiviTro.Actions;
@@ -431,7 +428,7 @@ namespace MiviTro.Professional.vdPrimaries
 																				else if (grip.Selection[0] is vdPolyline)
 																				{
 																					vdPolyline polyline = grip.Selection[0] as vdPolyline;
-																					if (polyline.Flag == 0 && polyline.SPlineFlag == vdPolyline.SPLINETYPE.NONE && polyline.VertexList.Count == 2 && polyline.VertexList[0].Bulge == 0)
+																					if (polyline.Flag == 0 && polyline.SPlineFlag == VdConstSplineFlag.SFlagSTANDARD && polyline.VertexList.Count == 2 && polyline.VertexList[0].Bulge == 0)
 																					{
 																						gPoint startP = LastPoi;
 																						if (grip.GripIndexes[0][0] == 1)
@@ -463,7 +460,7 @@ namespace MiviTro.Professional.vdPrimaries
 																if (grip.Selection[0] is vdPolyline)
 																{
 																	vdPolyline polyline = grip.Selection[0] as vdPolyline;
-																	if (polyline.SPlineFlag == MiviTro.Professional.vdFigures.vdPolyline.SPLINETYPE.NONE)
+																	if (polyline.SPlineFlag == VdConstSplineFlag.SFlagSTANDARD)
 																	{
 																		int index = grip.GripIndexes[0][0];
 																		if (index < polyline.VertexList.Count)

@@ -7,8 +7,6 @@ using System.Runtime.Serialization.Formatters.Binary;
 using MiviTro.Geometry;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.Control;
-using MiviTro.Professional.ObjectSnaps;
-using MiviTro.Professional.PrintDocument;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;

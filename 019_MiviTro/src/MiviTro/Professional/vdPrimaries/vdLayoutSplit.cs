@@ -23,6 +23,7 @@ namespace MiviTro.Professional.vdPrimaries
 	[ComVisible(true)]
 	public class vdLayoutSplit : vdLayout, IvdLayoutSplit
 	{
+	    public const string classname = "vdLayoutSplit";
 		#region SplitStyleEnum enumerator
 		/// <summary>
 		/// Defines the standard viewport types of a layout. 
@@ -89,7 +90,7 @@ namespace MiviTro.Professional.vdPrimaries
 			None, VSplit, HSplit
 		}
 		//split action. Used only in ActiveSplitStyle.
-		internal class SplitAction : Actions.BaseAction
+		internal class SplitAction : MiviTro.Actions.BaseAction
 		{
 			internal SplitActionType mSplitActionType;
 			vdLayoutSplit mlayout;
@@ -1106,7 +1107,7 @@ namespace MiviTro.Professional.vdPrimaries
 		{
 			base.MouseLeave(sender, e);
 		}
-		internal override void action_OnMouseLeave(Actions.BaseAction.BaseActionMouseEventArgs args)
+		internal override void action_OnMouseLeave(MiviTro.Actions.BaseAction.BaseActionMouseEventArgs args)
 		{
 			base.action_OnMouseLeave(args);
 		}

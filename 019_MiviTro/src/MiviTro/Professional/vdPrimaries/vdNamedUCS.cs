@@ -11,11 +11,8 @@ using MiviTro.Professional.Constants;
 using MiviTro.Generics;
 using System;
 using MiviTro.Professional.vdFigures;
-using MiviTro.Professional.vdTables;
 using System.ComponentModel;
-using System.Drawing.Drawing2D;
 using MiviTro.Render;
-using MiviTro.Professional.ModelHelpers;
 using System.Drawing.Design;
 using System.Drawing.Imaging;
 using System.Drawing.Text;
@@ -23,9 +20,6 @@ using MiviTro.Professional.Components;
 using MiviTro.Actions;
 using System.Windows.Forms;
 using System.Runtime.InteropServices;
-using MiviTro.Professional.Components.Charts;
-using MiviTro.Professional.PrintUtilities;
-using MiviTro.Professional.Command.CommandDispacher;
 
 namespace MiviTro.Professional.vdPrimaries
 {
@@ -46,6 +40,7 @@ namespace MiviTro.Professional.vdPrimaries
 
     public class vdNamedUCS : vdPrimary, IvdNamedUCS
 	{
+        public const string classname = "vdNamedUCS";
 		private string mName;
 		private string mDescription;
 		Matrix mUCSMatrix = new Matrix();

@@ -30,6 +30,7 @@ namespace MiviTro.Professional.vdPrimaries
 
 	public class vdMultilineStyleElements : vdBaseObject, IvdMultilineStyleElements, IEnumerable
 	{
+	    public const string classname = "vdMultilineStyleElements";
         private vdArray<vdMultilineStyleElement> marr = new vdArray<vdMultilineStyleElement>();
 
 		/// <summary>
@@ -327,6 +328,7 @@ namespace MiviTro.Professional.vdPrimaries
     [Guid("BFF104F3-C03A-4e44-B97A-65DB41C64D63")]
 	public class vdMultilineStyleElement : vdBaseObject, IvdMultilineStyleElement, ICloneable
 	{
+	    public const string classname = "vdMultilineStyleElement";
 		double mOffset = .5;
         vdColor mElementColor;
         vdLineType mElementLinestyle;

@@ -4,12 +4,8 @@ namespace MiviTro.Professional.vdPrimaries
     using MiviTro.Professional.vdObjects;
     using MiviTro.Professional.vdCollections;
     using MiviTro.Geometry;
-    using MiviTro.Professional.ComponentModel;
-    using MiviTro.Audits;
     using MiviTro.Professional.Constants;
     using MiviTro.Render;
-    using MiviTro.Professional.ObjectSnaps;
-    using MiviTro.Professional.Ext.ConvexHull;
 
     /// <summary>
     /// Holds the fields of an unrecognized custom object as named properties, so that it can be
@@ -17,6 +13,7 @@ namespace MiviTro.Professional.vdPrimaries
     /// </summary>
     internal class vdProxyObject : IvdProxySerializer
     {
+        public const string classname = "vdProxyObject";
         string mcustomtype;
 
         protected vdXProperties mProxyProperties = new vdXProperties();
@@ -62,6 +59,7 @@ namespace MiviTro.Professional.vdPrimaries
     /// </summary>
     internal class vdProxyFigure : vdFigure, IvdProxyFigureExport
     {
+        public const string classname = "vdProxyFigure";
         string mcustomtype;
 
         [ScriptSerialize()]

@@ -1,15 +1,12 @@
 namespace MiviTro.Professional.vdPrimaries
 {
     using System;
-    using MiviTro.Professional.ComponentModel;
     using MiviTro.Serialize;
     using MiviTro.Geometry;
     using MiviTro.Render;
     using MiviTro.Professional.vdCollections;
     using MiviTro.Professional.vdFigures;
     using MiviTro.Professional.Constants;
-    using MiviTro.Professional.ObjectSnaps;
-    using MiviTro.Professional.Ext.ConvexHull;
 
     /// <summary>
     /// Base for shapes whose sub-entities come from FillShapeEntities in local space. Origin,

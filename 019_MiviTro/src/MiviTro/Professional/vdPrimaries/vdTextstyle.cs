@@ -12,7 +12,6 @@ using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdFigures;
-using MiviTro.Professional.CommandLines;
 
 namespace MiviTro.Professional.vdPrimaries
 {	
@@ -23,6 +22,7 @@ namespace MiviTro.Professional.vdPrimaries
 	[ComVisible(true), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(IvdTextstyle)),Guid("A28D85DE-DFC5-450B-BD1D-26C3C34C7F8B")]
 	public sealed class vdTextstyle : vdPrimary, IvdTextstyle, IComparable, ICompareHash
 	{
+	    public const string classname = "vdTextstyle";
 		[IgnoreFromObjectWalker]
 		private grTextStyle mgrStyle;
 		private string mName =null;

@@ -26,6 +26,7 @@ namespace MiviTro.Professional.vdPrimaries
     [Guid("5CEE52C0-5E4D-4635-A8CD-374F6EF02E16")]
     public class vdView : vdPrimary, IFrozenLayers, IvdView
     {
+        public const string classname = "vdView";
         /// <summary>
         /// Empty or null names read back as "Anonymous" through the Name getter, while Serialize
         /// writes this raw field.
