@@ -26,7 +26,7 @@ namespace MiviTro.DrawElements
     /// <summary>Lines rising at 45 degrees.</summary>
     public class grPatternFDiagonal : grPattern
     {
-        public grPatternFDiagonal() : base("U10_45")
+        public grPatternFDiagonal() : base("U10_135")
         {
             _patterns.AddItem(new grPatternLine(Math.PI / 4.0, 0, 0, -Math.Sqrt(0.5), Math.Sqrt(0.5), new double[0]));
         }
@@ -34,7 +34,7 @@ namespace MiviTro.DrawElements
     /// <summary>Lines falling at 135 degrees.</summary>
     public class grPatternBDiagonal : grPattern
     {
-        public grPatternBDiagonal() : base("U10_135")
+        public grPatternBDiagonal() : base("U10_45")
         {
             _patterns.AddItem(new grPatternLine(3.0 * Math.PI / 4.0, 0, 0, -Math.Sqrt(0.5), -Math.Sqrt(0.5), new double[0]));
         }

@@ -167,8 +167,8 @@ namespace MiviTro.Render
         public static DrawPixelCrossDelegate DrawPixelCross = delegate (IntPtr context, int x, int y, double z, int size, byte red, byte green, byte blue, byte alpha, int penwidth) { return vdglTypes.SelectStatusCode.Noclip; };
         public static int nLists;
         public static int nTextures;
-        /// <summary>False: the native library is not loaded.</summary>
-        public static bool Initialized { get { return false; } }
+        /// <summary>True: this stand-in is ready at once; drawing goes through the managed GDI+ render.</summary>
+        public static bool Initialized { get { return true; } }
         public static vdglTypes.lockStatus LockGL(IntPtr context, vdglTypes.lockStatus status) { return vdglTypes.lockStatus.None; }
         public static void UnLockGL(IntPtr context) { }
         public static void FlushDrawBuffers(IntPtr context, int mode) { }
