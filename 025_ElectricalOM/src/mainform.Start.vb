@@ -18,6 +18,7 @@ Partial Public Class mainform
         ElectricalOMCommon.Functions.ValitadeRegistry()
         Electrical2OMeditionFunctions.methods = load_data.load_methods()
         Electrical2OMeditionFunctions.methods_descriptions = load_data.load_method_description()
+        Electrical2OMeditionFunctions.cables = load_data.load_cables()
         Text = "ElectricalOM " & My.Application.Info.Version.ToString()
         update_filemenu()
         _add_boq_export_menu(Me, EventArgs.Empty)
