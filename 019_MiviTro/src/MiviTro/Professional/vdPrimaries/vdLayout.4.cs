@@ -481,7 +481,7 @@ namespace MiviTro.Professional.vdPrimaries
 		[System.ComponentModel.Browsable(false)]
 		public MiviTro.Professional.ActionUtility.Utility ActionUtility
 		{
-			get { return mActionUtility; }
+			get { if (mActionUtility == null) mActionUtility = new MiviTro.Professional.ActionUtility.Utility(this); return mActionUtility; }
 		}
 		/// <summary>
 		/// Returns true when the layout is active.
