@@ -3,6 +3,8 @@ using System.Drawing;
 using System.IO;
 using MiviTro.Geometry;
 using MiviTro.Professional.Components;
+using MiviTro.Professional.Constants;
+using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
@@ -24,6 +26,21 @@ namespace MiviTro.Tests
             vdDocument doc = NewDocument();
             doc.Model.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(10, 5, 0)));
             doc.Model.Entities.AddItem(new vdCircle(doc, new gPoint(20, 0, 0), 3));
+            // The further figures lie inside the line's and circle's box, so the extents stay the same.
+            doc.Model.Entities.AddItem(new vdArc(doc, new gPoint(5, 0, 0), 2, Math.PI / 6, Math.PI / 2));
+            doc.Model.Entities.AddItem(new vdPolyline(doc, new gPoints(new gPoint[] { new gPoint(2, -2, 0), new gPoint(6, -2, 0), new gPoint(6, -1, 0) })));
+            doc.Model.Entities.AddItem(new vdText(doc, "AB", new gPoint(1, 3, 0), 1));
+            vdPolyline hatch = new vdPolyline(doc, new gPoints(new gPoint[] { new gPoint(12, -2, 0), new gPoint(15, -2, 0), new gPoint(15, 1, 0), new gPoint(12, 1, 0) }));
+            hatch.Flag = VdConstPlineFlag.PlFlagCLOSE;
+            hatch.HatchProperties = new vdHatchProperties(VdConstFill.VdFillModePattern);
+            hatch.HatchProperties.HatchPattern = doc.HatchPatterns.FindName("ANSI31");
+            hatch.HatchProperties.HatchScale = 0.3;
+            hatch.HatchProperties.FillColor = new vdColor(Color.Red);
+            doc.Model.Entities.AddItem(hatch);
+            vdBlock block = new vdBlock(doc, "MARK");
+            block.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(1, 1, 0)));
+            doc.Blocks.AddItem(block);
+            doc.Model.Entities.AddItem(new vdInsert(doc, block, new gPoint(16, 2, 0), Math.PI / 2, 1, 1, 1));
             return doc;
         }
 
@@ -50,13 +67,35 @@ namespace MiviTro.Tests
                 Assert.True(doc.SaveAs(file));
                 vdDocument opened = NewDocument();
                 Assert.True(opened.Open(file));
-                Assert.Equal(2, opened.Model.Entities.Count);
-                vdLine line = opened.Model.Entities[0] as vdLine;
-                Assert.NotNull(line);
-                Assert.Equal(10.0, line.EndPoint.x, 6);
-                vdCircle circle = opened.Model.Entities[1] as vdCircle;
-                Assert.NotNull(circle);
-                Assert.Equal(3.0, circle.Radius, 6);
+                vdEntities figures = opened.Model.Entities;
+                Assert.Equal(7, figures.Count);
+                Assert.Equal(10.0, ((vdLine)figures[0]).EndPoint.x, 6);
+                Assert.Equal(3.0, ((vdCircle)figures[1]).Radius, 6);
+                vdArc arc = (vdArc)figures[2];
+                Assert.Equal(5.0, arc.Center.x, 6);
+                Assert.Equal(2.0, arc.Radius, 6);
+                Assert.Equal(Math.PI / 6, arc.StartAngle, 6);
+                Assert.Equal(Math.PI / 2, arc.EndAngle, 6);
+                vdPolyline polyline = (vdPolyline)figures[3];
+                Assert.Equal(3, polyline.VertexList.Count);
+                Assert.Equal(-1.0, polyline.VertexList[2].y, 6);
+                vdText text = (vdText)figures[4];
+                Assert.Equal("AB", text.TextString);
+                Assert.Equal(1.0, text.Height, 6);
+                Assert.Equal(3.0, text.InsertionPoint.y, 6);
+                vdPolyline hatch = (vdPolyline)figures[5];
+                Assert.Equal(VdConstPlineFlag.PlFlagCLOSE, hatch.Flag);
+                Assert.Equal(4, hatch.VertexList.Count);
+                Assert.Equal(VdConstFill.VdFillModePattern, hatch.HatchProperties.FillMode);
+                Assert.Same(opened.HatchPatterns.FindName("ANSI31"), hatch.HatchProperties.HatchPattern);
+                Assert.Equal(0.3, hatch.HatchProperties.HatchScale, 6);
+                Assert.Equal(Color.Red.ToArgb(), hatch.HatchProperties.FillColor.SystemColor.ToArgb());
+                vdInsert insert = (vdInsert)figures[6];
+                Assert.Equal(16.0, insert.InsertionPoint.x, 6);
+                Assert.Equal(Math.PI / 2, insert.Rotation, 6);
+                Assert.Equal("MARK", insert.Block.Name);
+                Assert.Same(opened.Blocks.FindName("MARK"), insert.Block);
+                Assert.Equal(1.0, ((vdLine)insert.Block.Entities[0]).EndPoint.y, 6);
             }
             finally
             {

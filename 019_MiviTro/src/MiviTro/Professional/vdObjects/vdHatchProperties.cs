@@ -32,7 +32,7 @@ namespace MiviTro.Professional.vdObjects
 
         VdConstFill mFillMode = VdConstFill.VdFillModeNone;
         vdColor mFillColor = new vdColor();
-        vdColor mFillBkColor = new vdColor(Color.Empty);
+        vdColor mFillBkColor = new vdColor(Color.Empty, 0);
         vdColor mGradientColor2 = new vdColor(Color.White);
         vdGdiPenStyle.GradientType mGradientType = vdGdiPenStyle.GradientType.None;
         double mGradientAngle = 0.0;
@@ -110,7 +110,7 @@ namespace MiviTro.Professional.vdObjects
             }
         }
 
-        [GlobalizedCategory("Hatch"), GlobalizedDisplayName("FillBkColor"), GlobalizedDescription("Get/Set the background color of a pattern fill (empty for none).")]
+        [GlobalizedCategory("Hatch"), GlobalizedDisplayName("FillBkColor"), GlobalizedDescription("Get/Set the background color of a pattern fill (AlphaBlending 0 for none).")]
         public vdColor FillBkColor
         {
             get { return mFillBkColor; }
@@ -693,11 +693,10 @@ namespace MiviTro.Professional.vdObjects
                 return render.StatusDraw;
             vdRender.DrawStatus status = render.StatusDraw;
             Color bk = mFillBkColor.SystemColor;
-            if (!IsSolidFill && !bk.IsEmpty && bk.A != 0)
+            if (!IsSolidFill && mFillBkColor.AlphaBlending != 0)
             {
-                render.PushPenstyle(new vdGdiPenStyle(bk, 255));
-                foreach (gPoints pts in GetFilledPolygons(render.CurveResolution, render.CurveResPixelSize))
-                    status = grHatch.FillPolygon(Owner, render, PSFillStyleFlag.Solid, pts);
+                render.PushPenstyle(new vdGdiPenStyle(bk, mFillBkColor.AlphaBlending));
+                status = hatch.DrawSolidChilds(render);
                 render.PopPenstyle();
                 if (status == vdRender.DrawStatus.Break)
                     return status;
@@ -899,7 +898,7 @@ namespace MiviTro.Professional.vdObjects
             {
                 case "FillMode": mFillMode = (VdConstFill)value; break;
                 case "FillColor": mFillColor = value as vdColor ?? new vdColor(); break;
-                case "FillBkColor": mFillBkColor = value as vdColor ?? new vdColor(Color.Empty); break;
+                case "FillBkColor": mFillBkColor = value as vdColor ?? new vdColor(Color.Empty, 0); break;
                 case "gradientTypeProp": mGradientType = (vdGdiPenStyle.GradientType)value; break;
                 case "gradientColor2": mGradientColor2 = value as vdColor ?? new vdColor(Color.White); break;
                 case "gradientAngle": mGradientAngle = (double)value; break;
