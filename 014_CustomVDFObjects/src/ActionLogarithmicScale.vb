@@ -14,7 +14,7 @@ Imports MiviTro.Geometry
 Public Class ActionLogarithmicScale
 
 
-    Inherits ActionEntityEx
+    Inherits ActionEntity
 
     Private figure As LogarithmicScale      'Define the vdFigure(s) which is implementing the action
 

@@ -120,7 +120,7 @@ Namespace Plan
                     b.Text.InsertionPoint.z = 0.0
                     b.Text.Update()
                 End If
-                b.UndoHistory.PopEnable()
+                b.Document.UndoHistory.PopEnable()
             End If
 
         End Sub
@@ -340,7 +340,7 @@ Namespace Plan
                     ScaleX = If(ScaleX < 0, -1 * value, value)
                     ScaleY = If(ScaleY < 0, -1 * value, value)
                     ' Groups the ScaleX and ScaleY history entries into one undo step.
-                    Me.UndoHistory.MakeGroup(2)
+                    Me.Document.UndoHistory.MakeGroup(2)
                 End If
             End Set
         End Property
@@ -602,13 +602,13 @@ Namespace Plan
                             If _Text.VerJustify <> MiviTro.Professional.Constants.VdConstVerJust.VdTextVerBottom Then
                                 _Text.VerJustify = MiviTro.Professional.Constants.VdConstVerJust.VdTextVerBottom
                             End If
-                            If _Text.HorJustify <> MiviTro.Professional.Constants.VdConstHorJust.VdTextHorMid Then
-                                _Text.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdTextHorMid
+                            If _Text.HorJustify <> MiviTro.Professional.Constants.VdConstHorJust.VdTextHorCenter Then
+                                _Text.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdTextHorCenter
                                 _Text.Update()
                             End If
                         Else
-                            If _Text.VerJustify <> MiviTro.Professional.Constants.VdConstVerJust.VdTextVerMiddle Then
-                                _Text.VerJustify = MiviTro.Professional.Constants.VdConstVerJust.VdTextVerMiddle
+                            If _Text.VerJustify <> MiviTro.Professional.Constants.VdConstVerJust.VdTextVerCen Then
+                                _Text.VerJustify = MiviTro.Professional.Constants.VdConstVerJust.VdTextVerCen
                             End If
                             If _Text.HorJustify <> MiviTro.Professional.Constants.VdConstHorJust.VdTextHorLeft Then
                                 _Text.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdTextHorLeft
@@ -1182,7 +1182,7 @@ Namespace Plan
         End Function
 
         ''' <summary>
-        ''' Outside serialization the getter always adds IsNoList3DObject. The setter strips it, so
+        ''' Outside serialization the getter always adds ExcludeFrom3DList. The setter strips it, so
         ''' the stored value never holds it and a file never receives it.
         ''' </summary>
         Public Overrides Property Draw3DFlag As Draw3DFlagEnum
@@ -1190,11 +1190,11 @@ Namespace Plan
                 If _serializing Then
                     Return MyBase.Draw3DFlag
                 Else
-                    Return MyBase.Draw3DFlag Or Draw3DFlagEnum.IsNoList3DObject
+                    Return MyBase.Draw3DFlag Or Draw3DFlagEnum.ExcludeFrom3DList
                 End If
             End Get
             Set(value As Draw3DFlagEnum)
-                MyBase.Draw3DFlag = value And Not Draw3DFlagEnum.IsNoList3DObject
+                MyBase.Draw3DFlag = value And Not Draw3DFlagEnum.ExcludeFrom3DList
             End Set
         End Property
 
@@ -1650,7 +1650,7 @@ Namespace Plan
                             LabelInsertionPoint = tpt
                             ' Groups the last two history entries, TextOffset and
                             ' LabelInsertionPoint, so one undo reverts the label drag.
-                            Me.UndoHistory.MakeGroup(2)
+                            Me.Document.UndoHistory.MakeGroup(2)
                             Exit For
                         End If
                     Next

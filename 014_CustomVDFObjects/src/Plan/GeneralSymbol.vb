@@ -152,7 +152,7 @@ Public Class GeneralSymbol
         reset_text()
         ' Vertical justification is set after reset_text, so it holds once reset_text has run, and
         ' Update applies it.
-        _Text.VerJustify = VdConstVerJust.VerMiddle
+        _Text.VerJustify = VdConstVerJust.VdTextVerCen
 
         _Text.Update()
     End Sub
@@ -244,7 +244,7 @@ Public Class GeneralSymbol
     ''' The copy is made through the copy constructor, so it gets fresh insert, text and offset
     ''' objects.
     ''' </summary>
-    Public Function Clone() As BaseSymbol
+    Public Overloads Function Clone() As BaseSymbol
         Return New GeneralSymbol(Me)
     End Function
 

@@ -19,7 +19,7 @@ Public Module PlanUnitGuess
     Private Const MaxSample As Integer = 5000
 
     Public Class Result
-        Public Units As vdDocument.InsUnitsEnum = vdDocument.InsUnitsEnum.unitsNone
+        Public Units As vdDocument.InsUnitsEnum = vdDocument.InsUnitsEnum.Unspecified
         Public Evidence As String = ""
     End Class
 
@@ -97,7 +97,7 @@ Public Module PlanUnitGuess
         End If
 
         r.Evidence = String.Join(", ", said)
-        ' At least two clues must vote and all must agree, or the unit stays unitsNone. Evidence
+        ' At least two clues must vote and all must agree, or the unit stays Unspecified. Evidence
         ' lists every clue that voted, even when no unit is chosen.
         If votes.Count >= 2 AndAlso votes.TrueForAll(Function(v) v = votes(0)) Then r.Units = votes(0)
         Return r
@@ -112,9 +112,9 @@ Public Module PlanUnitGuess
                      ByVal mmLo As Double, ByVal mmHi As Double, ByVal text As String)
         ' does this size belong to metres, or to millimetres?
         If v >= mLo AndAlso v <= mHi Then
-            votes.Add(vdDocument.InsUnitsEnum.unitsMeter) : said.Add(text)
+            votes.Add(vdDocument.InsUnitsEnum.Meters) : said.Add(text)
         ElseIf v >= mmLo AndAlso v <= mmHi Then
-            votes.Add(vdDocument.InsUnitsEnum.unitsMillimeter) : said.Add(text)
+            votes.Add(vdDocument.InsUnitsEnum.Millimeters) : said.Add(text)
         End If
     End Sub
 

@@ -24,14 +24,14 @@ Public Module PlanUnits
 
     ''' <summary>Drawing units per metre. 1.0 for a metres drawing, 1000.0 for millimetres.</summary>
     Public Function Factor(ByVal doc As vdDocument) As Double
-        ' Any unit other than millimetres, unitsNone included, counts as metres with factor 1.
-        If doc IsNot Nothing AndAlso doc.InsUnits = vdDocument.InsUnitsEnum.unitsMillimeter Then Return 1000.0
+        ' Any unit other than millimetres, Unspecified included, counts as metres with factor 1.
+        If doc IsNot Nothing AndAlso doc.InsUnits = vdDocument.InsUnitsEnum.Millimeters Then Return 1000.0
         Return 1.0
     End Function
 
     ''' <summary>Is the drawing drawn in millimetres</summary>
     Public Function IsMm(ByVal doc As vdDocument) As Boolean
-        Return doc IsNot Nothing AndAlso doc.InsUnits = vdDocument.InsUnitsEnum.unitsMillimeter
+        Return doc IsNot Nothing AndAlso doc.InsUnits = vdDocument.InsUnitsEnum.Millimeters
     End Function
 
     ''' <summary>The drawing's unit name: mm or m.</summary>
@@ -75,11 +75,11 @@ Public Module PlanUnits
         If doc Is Nothing Then Return
 
         ' The stored unit wins over the file's InsUnits. A millimetres InsUnits without a stored
-        ' "mm" is reset to unitsNone, which reads as metres. Other units are left as they are.
+        ' "mm" is reset to Unspecified, which reads as metres. Other units are left as they are.
         If StoredIsMm(doc) Then
-            doc.InsUnits = vdDocument.InsUnitsEnum.unitsMillimeter
-        ElseIf doc.InsUnits = vdDocument.InsUnitsEnum.unitsMillimeter Then
-            doc.InsUnits = vdDocument.InsUnitsEnum.unitsNone
+            doc.InsUnits = vdDocument.InsUnitsEnum.Millimeters
+        ElseIf doc.InsUnits = vdDocument.InsUnitsEnum.Millimeters Then
+            doc.InsUnits = vdDocument.InsUnitsEnum.Unspecified
         End If
     End Sub
 
@@ -131,7 +131,7 @@ Public Module PlanUnits
         ' Metres are written as "m", which StoredIsMm reads the same as an absent property.
         If lay IsNot Nothing Then lay.XProperties.SetXProperty(UnitXPropertyName, If(mm, UnitMm, UnitM))
         ' Drawing units in mm or m.
-        doc.InsUnits = If(mm, vdDocument.InsUnitsEnum.unitsMillimeter, vdDocument.InsUnitsEnum.unitsNone)
+        doc.InsUnits = If(mm, vdDocument.InsUnitsEnum.Millimeters, vdDocument.InsUnitsEnum.Unspecified)
     End Sub
 
 End Module

@@ -362,7 +362,7 @@ Public Class PlanViewport
         For Each p As gPoint In Vertices()
             pline.VertexList.Add(New Vertex(p))
         Next
-        pline.Flag = VdConstPlineFlag.PlineClose
+        pline.Flag = VdConstPlineFlag.PlFlagCLOSE
         Return pline
     End Function
 

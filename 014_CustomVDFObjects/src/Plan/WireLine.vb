@@ -677,7 +677,7 @@ Namespace Plan
                     If Value = True Then
                         WirePolyline.SPlineFlag = VdConstSplineFlag.SFlagSTANDARD
                     Else
-                        WirePolyline.SPlineFlag = VdConstSplineFlag.SFlagNONE
+                        WirePolyline.SPlineFlag = VdConstSplineFlag.SFlagSTANDARD
                     End If
                     ' Update re-runs the label placement, which turns a two-vertex wire back to
                     ' straight.
@@ -855,7 +855,7 @@ Namespace Plan
                     ' A two-vertex wire is always forced straight, which undoes CurvedWiring for
                     ' it, and the label sits at the midpoint.
                     If WirePolyline.VertexList.Count = 2 Then
-                        WirePolyline.SPlineFlag = VdConstSplineFlag.SFlagNONE
+                        WirePolyline.SPlineFlag = VdConstSplineFlag.SFlagSTANDARD
                         _Insert.InsertionPoint = gPoint.MidPoint(WirePolyline.VertexList(0).AsgPoint, WirePolyline.VertexList(1).AsgPoint)
                     ElseIf WirePolyline.VertexList.Count = 3 Then
                         _Insert.InsertionPoint = WirePolyline.VertexList(1).AsgPoint
@@ -1080,7 +1080,7 @@ Namespace Plan
 
                         LabelInsertionPoint = p
 
-                        UndoHistory.MakeGroup(2)
+                        Document.UndoHistory.MakeGroup(2)
 
                         Exit For
                     Else

@@ -642,7 +642,7 @@ Namespace Schematic
         ''' The text at a pixel: the nearest, then the smallest, then the one
         ''' closest to its centre; or Nothing.
         ''' </summary>
-        Public Function TextAtPixel(point As Point, world2Pixel As Matrix, pick As Double) As vdFigure
+        Public Function TextAtPixel(point As Drawing.Point, world2Pixel As Matrix, pick As Double) As vdFigure
             _take_read_figures(Document)
             If mContent Is Nothing Then Return Nothing
 
@@ -695,7 +695,7 @@ Namespace Schematic
         ''' <summary>
         ''' The content text at a pixel of a document, or Nothing.
         ''' </summary>
-        Public Function TextAt(point As Point, doc As vdDocument) As vdFigure
+        Public Function TextAt(point As Drawing.Point, doc As vdDocument) As vdFigure
             If doc Is Nothing Then Return Nothing
             ' The pick distance is never less than 3 pixels.
             Return TextAtPixel(point, doc.World2PixelMatrix, Math.Max(3, doc.GlobalRenderProperties.PickSize))
@@ -812,7 +812,7 @@ Namespace Schematic
                 ' collections weakly.
                 If value IsNot Nothing AndAlso Not _texts_applied.TryGetValue(value, m) Then
                     _apply_texts(value)
-                    _texts_applied.AddOrUpdate(value, _texts_applied_mark)
+                    _texts_applied.Add(value, _texts_applied_mark)
                 End If
 
                 AddHistory("Content", value)
@@ -892,7 +892,7 @@ Namespace Schematic
                 ee.AddItem(c)
                 ' The weak table links a copy back to this snapshot without keeping either one
                 ' alive.
-                _exploded_parts.AddOrUpdate(c, Me)
+                _exploded_parts.Add(c, Me)
             Next
             Return ee
         End Function

@@ -457,7 +457,10 @@ namespace MiviTro.Professional.vdPrimaries
 						this.Render.GraphicsContext.Create(control, this, bkColor);
 					}
 					else
+					{
 						Document.ActionControl = control;
+						this.Render.GraphicsContext = Document.GlobalRenderProperties.GraphicsContext;
+					}
 				}
 				this.Render.Width = control.Width;
 				this.Render.Height = control.Height;
