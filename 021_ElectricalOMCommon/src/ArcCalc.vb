@@ -58,6 +58,22 @@ Public Class ArcCalc
         IncomerIsolation
         MV
         LoadEnd
+        ' Other names the callers use for the same scopes (same numbers).
+        [all] = CircuitProtection
+        [LV] = CircuitProtection
+        [Toggle] = CircuitProtection
+        [Incomer] = IncomerProtection
+        [Incommer] = IncomerProtection
+        [Imcoming_Device] = IncomerProtection
+        [enumDevice_home_circuit] = IncomerProtection
+        [Isolator] = IncomerIsolation
+        [enumDevice_isolator] = IncomerIsolation
+        [mv_panel] = MV
+        [MV_Device] = MV
+        [Supply] = MV
+        [Second] = MV
+        [Load_End] = LoadEnd
+        [enumDevice_circuit_load_end] = LoadEnd
     End Enum
 
     ''' <summary>

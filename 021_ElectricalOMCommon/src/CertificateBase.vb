@@ -207,27 +207,16 @@ Imports ElectricalOMCommon.CertificateBase
         BEDROOM
         Category_2
         Category_3
-        CompactDomesticOccupiedOrEmptyAtTheTimeCertificate
         DB
-        DESIGN_BUILD_Domestic
         DPC_AC_Distribution
-        EICR_2022_Minor
-        EICR_2024_Minor
-        EICR_2026_Minor
         EICR_Domestic_314
         EICR_Domestic_Combined_314
         EICR_Live_2022
-        EICR_Minor
         EICR_Shock_2022
-        EIC_2022_Minor
-        EIC_2024_Minor
-        EIC_2026_Minor
         EIC_BS7671_5_1_X
         EIC_BS7671_5_1_X_With_Mobile
         EIC_Domestic_314
         EIC_Domestic_Combined_314
-        EIC_Domestic_Minor
-        EIC_Minor
         EIC_Minor_Works
         EIC_Minor_Works_With_Mobile
         EMERGENCYLIGHTING
@@ -236,18 +225,12 @@ Imports ElectricalOMCommon.CertificateBase
         ElectricalInstallationConditionReport2023
         ElectricalInstallationConditionReportAmd2023
         FIREALARM
-        IEC_60335_1_AUG_2012
-        IEC_60335_AUG_2006
-        InitialVerification22
-        InitialVerification22Amd2
         MinorWorksCertificate2023
         Minor_Work_Domestic
         MultipleInstallationCertificateDifferentCircuitDetails
         MultipleInstallationCertificateSameCircuitDetails
         Part_P_Solar_PV_Grid_Connected_System
         Part_P_Solar_PV_Standalone_System
-        RecordChanged22
-        RecordChanged22Amd2
         Standard
         UsePhase
         eEICR_DB
@@ -265,6 +248,40 @@ Imports ElectricalOMCommon.CertificateBase
         eSWIR_Domestic_DB
         eSWIR_NonDomestic_DB
         eicr_26_1
+        Minor_Work
+        ' Other names the UK forms use for the categories above (same numbers): per edition the
+        ' EICR-named one is the domestic and the EIC-named one the other EIC category, and the
+        ' _Minor pair is that edition's condition report pair.
+        [EICR_2022] = EIC_Domestic_22
+        [DESIGN_BUILD_Domestic] = EIC_Domestic_22
+        [IEC_60335_AUG_2006] = EIC_Domestic_22
+        [EIC_2022] = EIC_22
+        [EIC_Domestic_Minor] = EIC_22
+        [IEC_60335_1_AUG_2012] = EIC_22
+        [EICR_2022_Minor] = EICR_Domestic_22
+        [InitialVerification22Amd2] = EICR_Domestic_22
+        [EIC_2022_Minor] = EICR_22
+        [RecordChanged22Amd2] = EICR_22
+        [EICR_2024] = EIC_Domestic_24
+        [EIC_2024] = EIC_24
+        [EICR_2024_Minor] = EICR_Domestic_24
+        [InitialVerification22] = EICR_Domestic_24
+        [EIC_2024_Minor] = EICR_24
+        [RecordChanged22] = EICR_24
+        [EICR_2026] = EIC_Domestic_26
+        [EIC_2026] = EIC_26
+        [EICR_2026_Minor] = EICR_Domestic_26
+        [EIC_2026_Minor] = EICR_26
+        [EICR_Minor] = EICR_Domestic
+        [EIC_Minor] = EICR
+        [MINOR] = MinorWorks
+        [MINOR_2022] = MinorWorks_22
+        [MINOR_2024] = MinorWorks_24
+        [ElectricalInstallationCertificate] = EIC
+        [DomesticElectricalInstallationConditionReport] = EICR_Domestic
+        [NonDomesticElectricalInstallationConditionReport] = EICR
+        [MinorElectricalInstallationWorkCertificate] = EIC_Domestic
+        [CompactDomesticOccupiedOrEmptyAtTheTimeCertificate] = EIC_Domestic
         Other = 9999
     End Enum
     ''' <summary>

@@ -254,6 +254,7 @@ Public Module Functions
         End If
     End Sub
 
+    <System.Runtime.CompilerServices.Extension()>
     Public Sub SetXElementValue(_Xelement As XElement, Attribute As String, ByRef param As Object, value As Object, Optional createNewAttr As Boolean = True)
         Functions.SetCulture()
         If _Xelement IsNot Nothing Then
@@ -433,6 +434,7 @@ Public Module Functions
     '<arg:string
     '>return bool
     '------------------------------
+    <System.Runtime.CompilerServices.Extension()>
     Public Function TickOrXSymbolToBool(symbol As String) As Boolean
         If symbol IsNot Nothing AndAlso symbol = TickSymbol() Then
             Return True

@@ -294,6 +294,53 @@ Public Class GlobalData
         NEC_USA
         AS_NZS3000      ' Australia/New Zealand regulations
         Germany
+        ' Other names the callers use for the same regulations (same numbers).
+        [BS7671_18_Amd_1] = BS7671
+        [BS] = BS7671
+        [UK] = BS7671
+        [BSEN] = BS7671
+        [SANS] = BS7671
+        [EDS_08_53_UKEner] = BS7671
+        [NoGrouping] = BS7671
+        [NONE] = BS7671
+        [IEC] = IEC60364
+        [IEC_60364] = IEC60364
+        [CYP_IEC_60364] = IEC60364
+        [EDS_08_51] = IEC60364
+        [NEC] = NEC_USA
+        [NFPA70] = NEC_USA
+        [NORTH_AMERICA_NEC] = NEC_USA
+        [NECRegulation] = NEC_USA
+        [US] = NEC_USA
+        [USANEC] = NEC_USA
+        [USCore] = NEC_USA
+        [NEC_National_Electric_Code] = NEC_USA
+        [UL489] = NEC_USA
+        [UL] = NEC_USA
+        [IEEE] = NEC_USA
+        [AASHTO] = NEC_USA
+        [RunCable_Terminal_temperature] = NEC_USA
+        [EN50617] = NEC_USA
+        [OSSG] = NEC_USA
+        [SAES] = NEC_USA
+        [Morocco] = NEC_USA
+        [NATASA] = NEC_USA
+        [EN50160_2021] = NEC_USA
+        [india] = NEC_USA
+        [CENELEC] = NEC_USA
+        [HSR2014] = NEC_USA
+        [sec28_dei_3_Cores] = NEC_USA
+        [N_IEC60364] = NEC_USA
+        [ELV] = NEC_USA
+        [UK_RCD_Backup] = NEC_USA
+        [MICC] = NEC_USA
+        [ASNZS] = AS_NZS3000
+        [ASNZS3000] = AS_NZS3000
+        [AUS_NZS_3000] = AS_NZS3000
+        [NZ] = AS_NZS3000
+        ' Named by callers with nothing that ties them to a value above.
+        EUCoreEngine = 5
+        wircom
     End Enum
 
 

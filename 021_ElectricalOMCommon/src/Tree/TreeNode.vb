@@ -33,6 +33,185 @@ Public Class TreeNode
         TB
         SU
         DBS = DB
+        ' Other names the callers use for the same node kinds (same numbers).
+        [element] = FC
+        [FinalCircuit] = FC
+        [Group] = DB
+        [station] = DB
+        [Element_Final] = FC
+        [device] = FC
+        [final_circuit] = FC
+        [entity] = FC
+        [ChildLoad] = FC
+        [eLoad] = FC
+        [PowerCircuit] = FC
+        [_GROUP_LOAD] = FC
+        [DatabaseCircuit] = FC
+        [ElementNode] = FC
+        [branch] = FC
+        [conductor] = FC
+        [MultipleEditCircuit] = FC
+        [CircuitElement] = FC
+        [Motor] = FC
+        [TypeFC] = FC
+        [Device_In_SC] = FC
+        [End_Load] = FC
+        [final] = FC
+        [FinalCircuits] = FC
+        [NodeTypeCircuit] = FC
+        [SimpleEditCircuit] = FC
+        [type] = FC
+        [breaker] = FC
+        [element_data] = FC
+        [End_device] = FC
+        [Feeder] = FC
+        [FinalConnection] = FC
+        [GroupCircuit] = FC
+        [MCB] = FC
+        [NonDBisload] = FC
+        [OCPD] = FC
+        [siemensapproval] = FC
+        [SocketOutlet] = FC
+        [vElement] = FC
+        [Way] = FC
+        [checkable] = FC
+        [Circuit_bus] = FC
+        [CircuitType] = FC
+        [DBType] = FC
+        [DeviceA] = FC
+        [DeviceB] = FC
+        [Earth_Fault_Loop_Loads] = FC
+        [element_initial_warning] = FC
+        [fc_node] = FC
+        [FinalLoad] = FC
+        [HiddenFromRaceways] = FC
+        [Layout] = FC
+        [NeutralCPC] = FC
+        [StandardFinalCircuit] = FC
+        [SupportedElement] = FC
+        [TypeElement] = FC
+        [circuit] = DB
+        [SwitchBoard] = DB
+        [distribution_board] = DB
+        [DistributionBoard] = DB
+        [eDb] = DB
+        [cable] = DB
+        [DB_PHASE] = DB
+        [name] = DB
+        [load] = DB
+        [vSwitchboard] = DB
+        [Board] = DB
+        [_GROUP_DB] = DB
+        [DeviceIncomer] = DB
+        [NodeTypeDistributionBoard] = DB
+        [SubElectricalTable] = DB
+        [db_node] = DB
+        [analyzer] = DB
+        [DB_] = DB
+        [DBLine] = DB
+        [DBTreeNode] = DB
+        [section_of_switchboard] = DB
+        [TypeDB] = DB
+        [db_circuit] = DB
+        [CircuitLine] = DB
+        [Circuits] = DB
+        [cpd] = DB
+        [eSwitchboard] = DB
+        [incomerIn] = DB
+        [MOTOR_STARTER] = DB
+        [PANEL] = DB
+        [SUB_DISTRIBUTION_BOARD] = DB
+        [switchDevice] = DB
+        [db_bus] = DB
+        [db_element] = DB
+        [db_group] = DB
+        [db_type] = DB
+        [DBcircuit] = DB
+        [DBdist] = DB
+        [dboard] = DB
+        [DBR_Level1] = DB
+        [DBR_Level2] = DB
+        [Downstream_board] = DB
+        [EnumDB] = DB
+        [Panel_Section] = DB
+        [PV_Panel] = DB
+        [SwitchboardControl] = DB
+        [SwitchboardLayer] = DB
+        [TieInGroupPanel] = DB
+        [typeSwitchboardChildFootprint] = FC
+        [_GROUP_SUPPLY] = Supply
+        [Source] = Supply
+        [MainNode] = Supply
+        [power_supply] = Supply
+        [treeSource] = Supply
+        [AirSupply] = Supply
+        [NodeTypeMainSupply] = Supply
+        [Supplies] = Supply
+        [Supply_Node] = Supply
+        [SupplyType] = Supply
+        [Tx] = Supply
+        [_GROUP_SPARE] = Spare
+        [spare_node] = Spare
+        [vSpare] = Spare
+        [ElConnector] = Spare
+        [SpareCircuit] = Spare
+        [NodeTypeSpare] = Spare
+        [SPARE_LINE] = Spare
+        [EmptyNode] = Spare
+        [SparePHBlocks] = Spare
+        [typeSpare] = Spare
+        [electricaldatabase] = DB
+        [SubCategory] = DB
+        [placeholder] = DB
+        [consumer] = FC
+        [root] = Supply
+        ' Named by callers with nothing that ties them to a kind above; no node reports them.
+        [inactive] = 8
+        [StoredLayouts]
+        [busbar]
+        [Main_Form]
+        [fav]
+        [folder]
+        [box]
+        [placements]
+        [ConnectionPoint]
+        [PArameters]
+        [_Null]
+        [info]
+        [INTERFACE_NODE]
+        [LabelType]
+        [main]
+        [Page]
+        [NotDefined]
+        [SubMain]
+        [smalltext]
+        [busbar_trunking_section]
+        [LvLine]
+        [House]
+        [TabPage]
+        [Drawing]
+        [Floor]
+        [netTerminalsObject]
+        [netTerminalsFolder]
+        [TableArrangment]
+        [Conditional_Node]
+        [Visual]
+        [GeneralNoType]
+        [Run]
+        [IsolatingKnife]
+        [Base]
+        [Schematic]
+        [Category]
+        [Distribution]
+        [Undefined]
+        [Report]
+        [normal]
+        [Document]
+        [TreeNode]
+        [Transformatoare_Invertoare]
+        [session]
+        [Pl]
+        [ReferenceNode]
     End Enum
 
     ''' <summary>

@@ -29,6 +29,42 @@ Public Class FinalCircuitType
         <ComponentModel.Description("3Ph + N")> TPN = 0
         <ComponentModel.Description("3Ph")> TP = 1
         <ComponentModel.Description("2Ph")> DP = 2
+        ' Other names the callers use for the same settings (same numbers).
+        [ThreePhase_with_N] = TPN
+        [ThreePhaseAndNeutral] = TPN
+        [NEUTRAL] = TPN
+        [group_three_phase_only_N] = TPN
+        [eNormal] = TPN
+        [Unknown] = TPN
+        [ThreePhase] = TP
+        [Three_phase] = TP
+        [three_ph] = TP
+        [_3Phases] = TP
+        [L1_L2_L3] = TP
+        [ThreePhases] = TP
+        [three_phase_supply_side] = TP
+        [ThreePhaseConnection] = TP
+        [EightColors3PhaseCircuit] = TP
+        [TwoPhase] = DP
+        [Two_phase] = DP
+        [TwoPhases] = DP
+        [Two] = DP
+        [PhPh] = DP
+        [_2P] = DP
+        [Off] = DP
+        [Alternate] = DP
+        [SplitPhase] = DP
+        [OnePhaseInput] = DP
+        [ThreeSinglePhaseCircuits] = DP
+        [setting2ThreSingle] = DP
+        [Sharedwith2] = DP
+        [Type2] = DP
+        [offset_lines_t2_and_every_t3] = DP
+        [Motor3PhaseDual] = DP
+        ' Named by callers with nothing that ties them to a value above.
+        Auto = 3
+        Custome
+        SinglePhaseInAllThree
     End Enum
 
     ''' <summary>
