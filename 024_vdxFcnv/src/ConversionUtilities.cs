@@ -23,7 +23,7 @@ namespace vdxFcnv
     ///     some static method that handle opening and saving file formats   
     /// </summary>
     [SuppressUnmanagedCodeSecurity]
-    public static class ConversionUtilities
+    public static partial class ConversionUtilities
     {
         /// <summary>
         /// Gets or Sets simulation of non Microsoft platform.
@@ -1451,8 +1451,8 @@ namespace vdxFcnv
                 document.Openflags = document.Openflags | (MiviTro.Professional.vdObjects.vdDocument.OpenFlagsEnum)1 | (MiviTro.Professional.vdObjects.vdDocument.OpenFlagsEnum)2;
                 // A page index of -1 is replaced by the global default page unless that default is
                 // -2 or lower.
-                if (pageindex == -1 && vdFileProperties.DefaultPDFPage > -2)
-                    pageindex = vdFileProperties.DefaultPDFPage;
+                if (pageindex == -1 && vdFileProperties.mDefaultPDFPage > -2)
+                    pageindex = vdFileProperties.mDefaultPDFPage;
                 try
                 {
                     hr = readfunction(document, filename, pageindex);

@@ -4,6 +4,7 @@ using MiviTro.Geometry;
 using MiviTro.Professional.Components;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
+using MiviTro.Professional.vdPrimaries;
 using Xunit;
 
 namespace Engine.Satellites.Tests

@@ -264,7 +264,7 @@ namespace OpenVDF
             stream.Write(fig.LineTypeScale);
             stream.Write(new Vector());
             // Visibility is stored as 1 for visible and 2 for any other state.
-            stream.Write((short)(fig.visibility == MiviTro.Professional.Constants.VdConstVisibility.Visible ? 1 : 2));
+            stream.Write((short)(fig.visibility == vdFigure.VisibilityEnum.Visible ? 1 : 2));
             stream.WriteUNICODEString(fig.URL);
             stream.WriteUNICODEString(fig.ToolTip);
             stream.WriteUNICODEString(fig.Label);
@@ -284,7 +284,7 @@ namespace OpenVDF
             stream.Write((short)fig.LineWeight);
             stream.Write(fig.LineTypeScale);
             stream.Write(fig.ExtrusionVector);
-            stream.Write((short)(fig.visibility == MiviTro.Professional.Constants.VdConstVisibility.Visible ? 1 : 2));
+            stream.Write((short)(fig.visibility == vdFigure.VisibilityEnum.Visible ? 1 : 2));
             stream.WriteUNICODEString(fig.URL);
             stream.WriteUNICODEString(fig.ToolTip);
             stream.WriteUNICODEString(fig.Label);
@@ -1278,7 +1278,7 @@ namespace OpenVDF
             stream.Write((short)text.LineWeight);
             stream.Write(text.LineTypeScale);
             stream.Write(text.ExtrusionVector);
-            stream.Write((short)(text.visibility == MiviTro.Professional.Constants.VdConstVisibility.Visible ? 1 : 2));
+            stream.Write((short)(text.visibility == vdFigure.VisibilityEnum.Visible ? 1 : 2));
             stream.WriteUNICODEString(text.URL);
             stream.WriteUNICODEString(text.ToolTip);
             stream.WriteUNICODEString(text.Label);
@@ -1381,7 +1381,7 @@ namespace OpenVDF
             stream.Write((short)obj.LineWeight);
             stream.Write(obj.LineTypeScale);
             stream.Write(obj.ExtrusionVector);
-            stream.Write((short)(obj.visibility == MiviTro.Professional.Constants.VdConstVisibility.Visible ? 1 : 2));
+            stream.Write((short)(obj.visibility == vdFigure.VisibilityEnum.Visible ? 1 : 2));
             stream.WriteUNICODEString(obj.URL);
             stream.WriteUNICODEString(obj.ToolTip);
             stream.WriteUNICODEString(obj.Label);
@@ -1489,7 +1489,7 @@ namespace OpenVDF
             stream.Write((short)obj.LineWeight);
             stream.Write(obj.LineTypeScale);
             stream.Write(obj.ExtrusionVector);
-            stream.Write((short)(obj.visibility == MiviTro.Professional.Constants.VdConstVisibility.Visible ? 1 : 2));
+            stream.Write((short)(obj.visibility == vdFigure.VisibilityEnum.Visible ? 1 : 2));
             stream.WriteUNICODEString(obj.URL);
             stream.WriteUNICODEString(obj.ToolTip);
             stream.WriteUNICODEString(obj.Label);
@@ -1535,7 +1535,7 @@ namespace OpenVDF
             stream.Write((short)obj.LineWeight);
             stream.Write(obj.LineTypeScale);
             stream.Write(obj.ExtrusionVector);
-            stream.Write((short)(obj.visibility == MiviTro.Professional.Constants.VdConstVisibility.Visible ? 1 : 2));
+            stream.Write((short)(obj.visibility == vdFigure.VisibilityEnum.Visible ? 1 : 2));
             stream.WriteUNICODEString(obj.URL);
             stream.WriteUNICODEString(obj.ToolTip);
             stream.WriteUNICODEString(obj.Label);
@@ -1618,7 +1618,7 @@ namespace OpenVDF
             stream.Write((short)obj.LineWeight);
             stream.Write(obj.LineTypeScale);
             stream.Write(obj.ExtrusionVector);
-            stream.Write((short)(obj.visibility == MiviTro.Professional.Constants.VdConstVisibility.Visible ? 1 : 2));
+            stream.Write((short)(obj.visibility == vdFigure.VisibilityEnum.Visible ? 1 : 2));
             stream.WriteUNICODEString(obj.URL);
             stream.WriteUNICODEString(obj.ToolTip);
             stream.WriteUNICODEString(obj.Label);
@@ -1731,7 +1731,7 @@ namespace OpenVDF
             stream.Write((short)obj.LineWeight);
             stream.Write(obj.LineTypeScale);
             stream.Write(obj.ExtrusionVector);
-            stream.Write((short)(obj.visibility == MiviTro.Professional.Constants.VdConstVisibility.Visible ? 1 : 2));
+            stream.Write((short)(obj.visibility == vdFigure.VisibilityEnum.Visible ? 1 : 2));
             stream.WriteUNICODEString(obj.URL);
             stream.WriteUNICODEString(obj.ToolTip);
             stream.WriteUNICODEString(obj.Label);

@@ -383,7 +383,7 @@ namespace talveRia
 				AddRecord(39, txt.Thickness);
 			}
 			Vector extrusionVector=txt.ExtrusionVector;
-			gPoint insertionPoint=(txt as vdFigure).InsertionPoint;
+			gPoint insertionPoint=txt.InsertionPoint;
 			gPoint alignmentPoint=(txt).AlignmentPoint;
 			int myHor=0;
 			int myVer=0;

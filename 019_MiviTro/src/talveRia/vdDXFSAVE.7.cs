@@ -315,7 +315,7 @@ namespace talveRia
             // The rectangle corners are moved to world space and then into the extrusion's object
             // coordinate system. LWPOLYLINE stores only 2D vertices plus one elevation, taken from
             // the z of the first corner.
-            MiviTro.Geometry.gPoints pts = rect.GetSamplePoints(4);
+            MiviTro.Geometry.gPoints pts = rect.GetSamplePoints(4, 0);
             rect.ECSMatrix.Transform(pts);
             MiviTro.Geometry.gPoint p;
             MiviTro.Geometry.Vector v = rect.ExtrusionVector;
@@ -345,7 +345,7 @@ namespace talveRia
             {
                 // Fill, a label or a pen width cannot be expressed in the entity itself, so they
                 // are written as an extra parameter record that follows it.
-                if (rect.HatchProperties.FillMode != MiviTro.Render.vdHatchGraphics.FillModeEnum.NoFill ||
+                if (rect.HatchProperties.FillMode != MiviTro.Professional.Constants.VdConstFill.VdFillModeNone ||
                     entity.Label != "" || !entity.PenWidth.Equals(0.0))
                 {
                     AddVDEXTRAPARAM(entity, owner, add67);

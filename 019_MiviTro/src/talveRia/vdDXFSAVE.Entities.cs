@@ -443,7 +443,7 @@ namespace talveRia
             addpattern(mPatternName, mHatch.HatchProperties);
 
             // Gradient data is only written for versions newer than 2000.
-            if (mHatch.HatchProperties.gradientTypeProp != vdHatchProperties.VdHatchGradientTypeEnum.none && version > 2000)
+            if (mHatch.HatchProperties.gradientTypeProp != vdGdiPenStyle.GradientType.None && version > 2000)
             {
                 addGradientData(mHatch.HatchProperties);
             }
@@ -957,7 +957,7 @@ namespace talveRia
                     AddRecord(1001, "HATCHBACKGROUNDCOLOR");
                     AddRecord(1071, myhatch.HatchProperties.FillBkColor.ToInt32().ToString());
                 }
-                if (myhatch.HatchProperties.gradientTypeProp != vdHatchProperties.VdHatchGradientTypeEnum.none && version > 2000)
+                if (myhatch.HatchProperties.gradientTypeProp != vdGdiPenStyle.GradientType.None && version > 2000)
                 {
                     addGradientData(myhatch.HatchProperties);
                 }

@@ -1119,7 +1119,7 @@ namespace talveRia
             long cFileLen = file.BaseStream.Length;
 
             ttffonts = MainDoc.GetTTFFonts();
-            ttfFonts = vdDocument.GetTTFFileNames();
+            ttfFonts = grTextStyle.GetTTFFileNames();
             //---Start step meter
             MainDoc.MeterProgress.start("Importing Drawing", cFileLen);
             //---------------------------------------------

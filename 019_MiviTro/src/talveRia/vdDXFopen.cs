@@ -900,7 +900,7 @@ namespace talveRia
                             else
                                 if (Activator.IsExtensionOf(FontName, ".TTF") || Activator.IsExtensionOf(FontName, ".ttf"))
                                 {
-                                    string alternateName = vdDocument.GetTTFFontName(FontName, ttfFonts);
+                                    string alternateName = grTextStyle.GetTTFFontName(FontName, ttfFonts);
                                     if (alternateName != null)
                                         aStyle.FontFile = alternateName;
                                     else aStyle.FontFile = FontName;

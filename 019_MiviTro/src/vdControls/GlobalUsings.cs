@@ -42,3 +42,6 @@ global using MiviTro.WinMessages;
 global using BaseObject = MiviTro.Serialize.BaseObject;
 global using MiviTro.Advanced.Render;
 global using Activator = MiviTro.Serialize.Activator;
+// Names that two imported namespaces both hold: the engine's.
+global using Globals = MiviTro.Geometry.Globals;
+global using ProgressEventHandler = MiviTro.Professional.Control.ProgressEventHandler;

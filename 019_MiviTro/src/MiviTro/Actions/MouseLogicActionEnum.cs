@@ -17,6 +17,8 @@ namespace MiviTro.Actions
     {
         Default= 0x00,
         TouchScreen = 0x01,
-        SingleClkActionPoint = 0x02
+        SingleClkActionPoint = 0x02,
+        /// <summary>The usual mouse logic; same as Default.</summary>
+        Normal = Default,
     }
 }

@@ -18,7 +18,7 @@ namespace MiviTro.Geometry
 
 
     [Serializable, ComVisible(true), ClassInterface(ClassInterfaceType.AutoDual), ComDefaultInterface(typeof(IDoubleArray)), TypeConverter(), Guid("6B0C5E3A-2F4D-4C1B-9E57-3A8D2F61C0D4"), Editor(typeof(vdCollectionDialogEditorNOSorted), typeof(UITypeEditor))]
-    public class DoubleArray : BaseObject, IEnumerable, IVDSerialise, ICloneable, IDoubleArray, IvdValueTypeCollection, IListAdd, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, ICompareHash
+    public partial class DoubleArray : BaseObject, IEnumerable, IVDSerialise, ICloneable, IDoubleArray, IvdValueTypeCollection, IListAdd, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, ICompareHash
     {
         public const string classname = "DoubleArray";
 
@@ -105,7 +105,7 @@ namespace MiviTro.Geometry
         #endregion
 
         #region Implementation of IEnumerable
-        public IEnumerator GetEnumerator()
+        public System.Collections.Generic.IEnumerator<double> GetEnumerator()
         {
             return mList.GetEnumerator();
         }

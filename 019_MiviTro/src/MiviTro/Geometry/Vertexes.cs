@@ -18,7 +18,7 @@ namespace MiviTro.Geometry
     [ClassInterface(ClassInterfaceType.None)]
     [ComDefaultInterface(typeof(IVertexes))]
     [Guid("C7003BFC-45AF-48a2-A840-F115248F3240")]
-    public class Vertexes : BaseObject, IEnumerable, IVDSerialise, ICloneable, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IVertexes, ICompareHash
+    public partial class Vertexes : BaseObject, IEnumerable, IVDSerialise, ICloneable, IvdObjectCollection, IvdObjectCollectionAddItem, IItemTypeCollection, IVertexes, ICompareHash
     {
         public const string classname = "Vertexes";
         /// <summary>

@@ -24,7 +24,7 @@ namespace MiviTro.Geometry
 	ClassInterfaceAttribute(ClassInterfaceType.None),
 	ComDefaultInterfaceAttribute(typeof(IgPoints)),
 	GuidAttribute("28CD0DC6-8A2B-47f4-AED2-85BABB09A199")]
-	public class gPoints : BaseObject, IEnumerable, MiviTro.Serialize.IVDSerialise, ICloneable, IvdObjectCollection, IvdObjectCollectionAddItem, MiviTro.Generics.IItemTypeCollection, IgPoints, IListAdd, ICompareHash
+	public partial class gPoints : BaseObject, IEnumerable, MiviTro.Serialize.IVDSerialise, ICloneable, IvdObjectCollection, IvdObjectCollectionAddItem, MiviTro.Generics.IItemTypeCollection, IgPoints, IListAdd, ICompareHash
 	{
 	    public const string classname = "gPoints";
         private class CoordTypeComparer : IComparer<gPoint>
@@ -705,7 +705,7 @@ namespace MiviTro.Geometry
 			marr.EnsureCapacity(min);
         }
 
-        public IEnumerator GetEnumerator()
+        public System.Collections.Generic.IEnumerator<gPoint> GetEnumerator()
         {
 			return marr.GetEnumerator();
         }

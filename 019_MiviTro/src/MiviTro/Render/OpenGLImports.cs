@@ -9,7 +9,7 @@ namespace MiviTro.Render.OpenGL
     using System;
     using System.Runtime.InteropServices;
 
-    public static class OpenGLImports
+    public static partial class OpenGLImports
     {
         const string GL = "opengl32";
         const string GLX = "libGL.so.1";

@@ -10,6 +10,8 @@ namespace MiviTro.Render
         WireBase = 0,
         /// <summary>By its faces.</summary>
         SolidBase = 1,
+        /// <summary>By its faces, each picked as a whole; same as SolidBase.</summary>
+        WholeFace = SolidBase,
     }
 
     /// <summary>Options of a polyface.</summary>

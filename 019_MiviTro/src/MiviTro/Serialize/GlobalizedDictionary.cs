@@ -12,7 +12,7 @@ namespace MiviTro.Serialize
     /// prompts), looked up by their English key. A text that has no translation is shown as its
     /// key.
     /// </summary>
-    public class GlobalizedDictionary
+    public partial class GlobalizedDictionary
     {
         static readonly GlobalizedDictionary mDictionary = new GlobalizedDictionary();
         readonly Dictionary<string, string> mTexts = new Dictionary<string, string>(StringComparer.Ordinal);
@@ -90,8 +90,10 @@ namespace MiviTro.Serialize
         {
             PropertyDescriptorCollection props = TypeDescriptor.GetProperties(type, new Attribute[] { BrowsableAttribute.Yes });
             List<PropertyDescriptor> list = new List<PropertyDescriptor>();
+            lock (mDescribedTypes) mDescribedTypes.Add(type);
             foreach (PropertyDescriptor p in props)
-                list.Add(new GlobalizedPropertyDescriptor(p, this));
+                if (PropertyDescriptorEvents.GlobalPropertyDescriptorEvents.IsVisible(type.Name, p.Name))
+                    list.Add(new GlobalizedPropertyDescriptor(p, this));
             return new PropertyDescriptorCollection(list.ToArray());
         }
 
@@ -111,7 +113,7 @@ namespace MiviTro.Serialize
             public override string Description { get { return mDictionary[mBase.Description]; } }
             public override string Category { get { return mDictionary[mBase.Category]; } }
             public override Type ComponentType { get { return mBase.ComponentType; } }
-            public override bool IsReadOnly { get { return mBase.IsReadOnly; } }
+            public override bool IsReadOnly { get { return PropertyDescriptorEvents.GlobalPropertyDescriptorEvents.IsReadOnly(mBase.ComponentType.Name, mBase.Name, mBase.IsReadOnly); } }
             public override Type PropertyType { get { return mBase.PropertyType; } }
             public override bool CanResetValue(object component) { return mBase.CanResetValue(component); }
             public override object GetValue(object component) { return mBase.GetValue(component); }
@@ -145,7 +147,7 @@ namespace MiviTro.Serialize
     /// embedded in the assembly of the given type (under any namespace), then as a file in the
     /// given folder, the engine's folder or its resources folder. Null when it is nowhere.
     /// </summary>
-    public static class vdResourceManager
+    public static partial class vdResourceManager
     {
         /// <summary>The assembly that holds the engine's resources.</summary>
         public static Assembly ResourceAssembly

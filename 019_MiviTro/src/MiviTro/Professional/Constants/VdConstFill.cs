@@ -66,5 +66,13 @@ namespace MiviTro.Professional.Constants
         /// Constant specifying pattern filling.
         /// </summary>
         VdFillModePattern = 12,
+        /// <summary>
+        /// Constant specifying no filling (the figure shows its outline only); same as VdFillModeNone.
+        /// </summary>
+        VdFillModeOff = VdFillModeNone,
+        /// <summary>
+        /// Constant specifying outline-only drawing; same as VdFillModeNone.
+        /// </summary>
+        VdFillModeOutlines = VdFillModeNone,
     }
 }

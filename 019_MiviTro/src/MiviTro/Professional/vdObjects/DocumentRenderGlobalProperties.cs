@@ -24,6 +24,9 @@ namespace MiviTro.Professional.vdObjects
         public DocumentRenderGlobalProperties(bool isDefault)
             : base(isDefault)
         {
+            // The drawing context of the document's action control (vdLayout hands it to the
+            // first control; vdDocument.ActionControl reads the control from it).
+            GraphicsContext = new BitmapWrapper();
         }
 
         /// <summary>The document the settings belong to.</summary>

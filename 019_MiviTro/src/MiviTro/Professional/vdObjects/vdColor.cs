@@ -120,7 +120,11 @@ namespace MiviTro.Professional.vdObjects
 			/// <summary>
 			/// Not a color specified
 			/// </summary>
-			None = 198
+			None = 198,
+			/// <summary>
+			/// The object takes the color of the entity (block reference) that holds it; same as ByBlock.
+			/// </summary>
+			ByEntity = ByBlock
 		}
 		/// <summary>
 		/// Material color types

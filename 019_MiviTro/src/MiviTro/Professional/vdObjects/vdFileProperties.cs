@@ -20,7 +20,7 @@ namespace MiviTro.Professional.vdObjects
     [ClassInterface(ClassInterfaceType.None)]
     [ComDefaultInterface(typeof(IvdFileProperties))]
     [TypeConverter(typeof(ExpandableObjectConverter))]
-    public class vdFileProperties : MiviTro.Serialize.BaseObject, IVDSerialise, IvdFileProperties
+    public partial class vdFileProperties : MiviTro.Serialize.BaseObject, IVDSerialise, IvdFileProperties
     {
         public const string classname = "vdFileProperties";
 
@@ -80,6 +80,8 @@ namespace MiviTro.Professional.vdObjects
             PurgeUnusedBlocks = 8,
             OpenAsDXF = 16,
             ConvertToDxf = 32,
+            /// <summary>Fitted polylines are read from their fitted vertices, without the frame control points.</summary>
+            ReadingFilterFixStandardPline = 64,
         }
 
         [Flags]
@@ -238,8 +240,6 @@ namespace MiviTro.Professional.vdObjects
         public byte ImageSaveJPGQuality { get { return mImageSaveJPGQuality; } set { mImageSaveJPGQuality = Math.Min((byte)100, value); } }
         /// <summary>Milliseconds to wait for a file on a network folder; 0 turns loading such files off, -1 waits as long as it takes.</summary>
         public int LoadLocalNetworkFilesTimeout { get { return mLoadLocalNetworkFilesTimeout; } set { mLoadLocalNetworkFilesTimeout = value; } }
-        /// <summary>True when saving sets the modified time.</summary>
-        public bool OnSaveUpdateTime { get { return mOnSaveUpdateTime; } set { mOnSaveUpdateTime = value; } }
         public CompareDocumentSettingsClass CompareDocumentSettings { get { return mCompareDocumentSettings; } }
         public RenderFormats.SvgRender.SVGExportPropertiesFlags SVGExportProperties { get { return mSVGExportProperties; } set { mSVGExportProperties = value; } }
         public DWGExportFlags ExportDWGFlags { get { return mExportDWGFlags; } set { mExportDWGFlags = value; } }

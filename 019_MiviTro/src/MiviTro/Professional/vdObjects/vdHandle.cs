@@ -14,7 +14,7 @@ namespace MiviTro.Professional.vdObjects
     [ClassInterface(ClassInterfaceType.None)]
     [ComDefaultInterface(typeof(IvdHandle))]
     [TypeConverter(typeof(ExpandableObjectConverter))]
-    public class vdHandle : IvdHandle, IFromString, ICloneable
+    public partial class vdHandle : IvdHandle, IFromString, ICloneable
     {
         public const string classname = "vdHandle";
 

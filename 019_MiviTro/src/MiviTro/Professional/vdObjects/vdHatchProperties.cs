@@ -236,6 +236,9 @@ namespace MiviTro.Professional.vdObjects
                     if (mHatchPattern != null)
                         mPendingPatternName = null;
                 }
+                // Readers fill the pattern in place (name, lines), so without one set it is an own, empty one.
+                if (mHatchPattern == null && mPendingPatternName == null)
+                    mHatchPattern = new vdHatchPattern();
                 return mHatchPattern;
             }
             set

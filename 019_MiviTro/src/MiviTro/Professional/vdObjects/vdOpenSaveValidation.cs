@@ -30,11 +30,18 @@ namespace MiviTro.Professional.vdObjects
             return false;
         }
 
-        /// <summary>False: no answer here about the open format, so the document decides (valid stays false).</summary>
+        /// <summary>
+        /// True (valid) for a format that the open dialog lists, that is one the deployed converters
+        /// read; otherwise no answer here, so the document decides (valid stays false).
+        /// </summary>
         internal static bool IsvalidOpenFormat(string filename, out bool valid)
         {
             valid = false;
-            return false;
+            if (string.IsNullOrEmpty(filename) || !System.IO.Path.HasExtension(filename)) return false;
+            string pattern = "*" + System.IO.Path.GetExtension(filename).ToLowerInvariant();
+            foreach (string p in vdOpenSaveDialog.GetOpenDialogFilter().ToLowerInvariant().Split('|', ';'))
+                if (p.Trim() == pattern) valid = true;
+            return valid;
         }
 
         /// <summary>Saves a format the document does not write itself through the converters.</summary>

@@ -302,7 +302,7 @@ namespace MiviTro.Professional.vdObjects
     [ComVisible(true)]
     [ClassInterface(ClassInterfaceType.None)]
     [ComDefaultInterface(typeof(IvdPrint))]
-    public class vdPrint : vdObject, IvdPrint
+    public partial class vdPrint : vdObject, IvdPrint
     {
         public const string classname = "vdPrint";
         public enum DrawPaperHWMarginsEnum

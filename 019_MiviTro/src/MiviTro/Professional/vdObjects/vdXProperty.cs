@@ -41,6 +41,8 @@ namespace MiviTro.Professional.vdObjects
 			WorldDirection = 4,
             WorldSpaceScale = 8,
             WorldSpaceDist=16,
+            /// <summary>The value is not transformed; same as None.</summary>
+            Default = None,
 		}
 
         public vdXProperty()

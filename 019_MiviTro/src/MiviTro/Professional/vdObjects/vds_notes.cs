@@ -147,7 +147,7 @@ namespace MiviTro.Professional.vdObjects
     /// An object of a stream whose fields are kept as they were read, and written back the same
     /// way, so a document keeps what it can not interpret.
     /// </summary>
-    public class ReadProxy : IVDSerialise
+    public partial class ReadProxy : IVDSerialise
     {
         public const string classname = "ReadProxy";
 

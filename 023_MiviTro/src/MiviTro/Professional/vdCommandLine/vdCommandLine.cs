@@ -226,7 +226,7 @@ namespace MiviTro.Professional.vdCommandLine
             if (!Kernel32.IsWindowsPlatform) return;
             System.Windows.Forms.Message msg = new System.Windows.Forms.Message();
             msg.HWnd = this.Handle;
-            msg.Msg = MessageConstants.WM_KEYDOWN;
+            msg.Msg = (int)MessageManager.Messages.WM_KEYDOWN;
             msg.WParam = (IntPtr)(int)(e.KeyCode);
             vdProcessKeyMessage(ref msg);
         }
@@ -418,7 +418,7 @@ namespace MiviTro.Professional.vdCommandLine
             MessageManager.MSG msg = new MessageManager.MSG();
             msg.hwnd = mUserText.Handle;
             msg.lParam = System.IntPtr.Zero;
-            msg.message = MessageConstants.WM_KEYDOWN;
+            msg.message = (int)MessageManager.Messages.WM_KEYDOWN;
             msg.wParam = new System.IntPtr(KeyCode);
             MessageManager.TranslateAndDispatchMessage(ref msg);
         }
