@@ -68,7 +68,7 @@ Public Class CurveEditor
         ' underLoad is cleared before the optional open. From here on, OpenFile guards with
         ' UnderOpen instead.
         underLoad = False
-        ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.None
+        ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.OFF
         If Not OpenFileName Is Nothing Then
             OpenFile(OpenFileName)
         End If

@@ -207,7 +207,7 @@ Partial Public Class CurveViewer
         ' Fault lines only apply to the time-current views. Other curve types yield nothing.
         If ActiveCurveType <> CurveInstance.EnumCurveTypes.TimeAmps AndAlso ActiveCurveType <> CurveInstance.EnumCurveTypes.TimeAmpsEarth Then Exit Function
         For Each FigureModel As vdFigure In ActiveDoc.Model.Entities
-            If FigureModel.visibility = vdFigure.VisibilityEnum.VS_VISIBLE AndAlso IsFaultLine(FigureModel) Then Yield DirectCast(FigureModel, vdLine)
+            If FigureModel.visibility = vdFigure.VisibilityEnum.Visible AndAlso IsFaultLine(FigureModel) Then Yield DirectCast(FigureModel, vdLine)
         Next
     End Function
 

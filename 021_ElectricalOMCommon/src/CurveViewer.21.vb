@@ -141,7 +141,7 @@ Partial Public Class CurveViewer
             Return
         End If
         If _ActiveSetting Is Nothing OrElse e.Button <> MouseButtons.Left Then Return
-        Dim devS = TryCast(CType(_ActiveSetting.XProperties.FindName("Setting"), MiviTro.Professional.vdObjects.vdProperty).PropValue, DeviceIn.DeviceSetting)
+        Dim devS = TryCast(CType(_ActiveSetting.XProperties.FindName("Setting"), MiviTro.Professional.vdObjects.vdXProperty).PropValue, DeviceIn.DeviceSetting)
         If devS Is Nothing OrElse PDSettings Is Nothing Then Return
         For Each c As Control In PDSettings.Panel.Controls
             Dim ps = TryCast(c, PDSetting)

@@ -468,8 +468,8 @@ NOP:
             If Not ent Is Nothing AndAlso ent.Label = "s" AndAlso ent.visibility <> vdFigure.VisibilityEnum.Invisible Then
 
                 Try
-                    Dim devS As DeviceIn.DeviceSetting = CType(CType(ent.XProperties.FindName("Setting"), vdProperty).PropValue, DeviceIn.DeviceSetting)
-                    Dim ciin As CurveInstance = CType(CType(ent.XProperties.FindName("CurveInstance"), vdProperty).PropValue, CurveInstance)
+                    Dim devS As DeviceIn.DeviceSetting = CType(CType(ent.XProperties.FindName("Setting"), vdXProperty).PropValue, DeviceIn.DeviceSetting)
+                    Dim ciin As CurveInstance = CType(CType(ent.XProperties.FindName("CurveInstance"), vdXProperty).PropValue, CurveInstance)
                     If Not ARC_Flash_Mode OrElse _CurveInstances.Last IsNot ciin Then
                         If devS.SettingType = DeviceIn.DeviceSetting.SettingTypes.IARMS Then
                             For Each dsn In ciin.DeviceSettings
@@ -488,7 +488,7 @@ NOP:
                 ActiveSetting = CType(ent, vdRect)
                 prevLoc = _ActiveSetting.InsertionPoint
 
-                ActiveDevice = CType(CType(_ActiveSetting.XProperties.FindName("CurveInstance"), vdProperty).PropValue, CurveInstance)
+                ActiveDevice = CType(CType(_ActiveSetting.XProperties.FindName("CurveInstance"), vdXProperty).PropValue, CurveInstance)
                 Redraw = True
             End If
         End If
@@ -496,7 +496,7 @@ NOP:
         Dim writeCurrentDevice As Boolean = False
 
         If Not _ActiveSetting Is Nothing Then
-            Dim devS As DeviceIn.DeviceSetting = CType(CType(_ActiveSetting.XProperties.FindName("Setting"), vdProperty).PropValue, DeviceIn.DeviceSetting)
+            Dim devS As DeviceIn.DeviceSetting = CType(CType(_ActiveSetting.XProperties.FindName("Setting"), vdXProperty).PropValue, DeviceIn.DeviceSetting)
 
             ' The handle is released once the cursor is over 2 units from its centre with the
             ' button up. While the button is held it stays active however far the cursor goes.
@@ -507,7 +507,7 @@ NOP:
                 ActiveSetting = Nothing
                 Redraw = True
             ElseIf Not e.Button = System.Windows.Forms.MouseButtons.Left Then
-                ActiveDevice = CType(CType(_ActiveSetting.XProperties.FindName("CurveInstance"), vdProperty).PropValue, CurveInstance)
+                ActiveDevice = CType(CType(_ActiveSetting.XProperties.FindName("CurveInstance"), vdXProperty).PropValue, CurveInstance)
                 ' Relay settings leave the label unchanged.
                 If Not TypeOf devS Is DeviceIn.DeviceSettingRelay Then
                     Me.PDViewer.CoordinationLabel.Text = devS.Container.Name & " = " & devS.GetLabel(-1, Nothing)
@@ -519,8 +519,8 @@ NOP:
         End If
 
         If Not _ActiveSetting Is Nothing AndAlso e.Button = System.Windows.Forms.MouseButtons.Left Then
-            Dim devS As DeviceIn.DeviceSetting = CType(CType(_ActiveSetting.XProperties.FindName("Setting"), vdProperty).PropValue, DeviceIn.DeviceSetting)
-            ActiveDevice = CType(CType(_ActiveSetting.XProperties.FindName("CurveInstance"), vdProperty).PropValue, CurveInstance)
+            Dim devS As DeviceIn.DeviceSetting = CType(CType(_ActiveSetting.XProperties.FindName("Setting"), vdXProperty).PropValue, DeviceIn.DeviceSetting)
+            ActiveDevice = CType(CType(_ActiveSetting.XProperties.FindName("CurveInstance"), vdXProperty).PropValue, CurveInstance)
             Dim index As Integer = devS.SelectedSettingIndex
 
             Dim lenght As Double = 3
@@ -680,7 +680,7 @@ NOPE:
         ' Cursor priority: the active setting's drag direction, then the legend hand, then the
         ' idle "Ready" label, then a snapped point, otherwise a cross.
         If Not _ActiveSetting Is Nothing Then
-            Dim devS = CType(CType(_ActiveSetting.XProperties.FindName("Setting"), vdProperty).PropValue, DeviceIn.DeviceSetting)
+            Dim devS = CType(CType(_ActiveSetting.XProperties.FindName("Setting"), vdXProperty).PropValue, DeviceIn.DeviceSetting)
             If devS.SettingType = DeviceIn.DeviceSetting.SettingTypes.LC Or devS.SettingType = DeviceIn.DeviceSetting.SettingTypes.SC Or devS.SettingType = DeviceIn.DeviceSetting.SettingTypes.S2C Or devS.SettingType = DeviceIn.DeviceSetting.SettingTypes.IC Or devS.SettingType = DeviceIn.DeviceSetting.SettingTypes.IARMS Then
                 SetCursor(Cursors.SizeWE)
             Else

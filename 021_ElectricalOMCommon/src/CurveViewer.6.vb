@@ -223,7 +223,7 @@ Partial Public Class CurveViewer
 
         ' Highlights, hover labels and the earth-fault line are drawn only on screen, outside
         ' print mode and outside the magnifier.
-        If render IsNot Nothing AndAlso render.Display <> vdRender.DisplayMode.PrintMode AndAlso Not Me.UnderMagnifier Then
+        If render IsNot Nothing AndAlso render.Display <> vdRender.DisplayMode.PRINT_MAX AndAlso Not Me.UnderMagnifier Then
             Dim hld As CurveInstance = Nothing
             If Me._higlightDeviceLegend IsNot Nothing Then
                 hld = Me._higlightDeviceLegend.CurveInstance
@@ -337,7 +337,7 @@ Partial Public Class CurveViewer
             End If
 
             If Me.ActiveLine IsNot Nothing Then
-                Dim t = Me.ActiveLine.Clone(Me.ActiveDoc)
+                Dim t As vdFigure = Me.ActiveLine.Clone(Me.ActiveDoc)
                 t.PenColor.SystemColor = Color.Lime
                 DrawMark(t, render)
                 ' The label follows the mouse cursor, converted from screen to drawing
@@ -351,7 +351,7 @@ Partial Public Class CurveViewer
 
             If CurveType = CurveInstance.EnumCurveTypes.Letthrough OrElse CurveType = CurveInstance.EnumCurveTypes.Inrush Then
                 If Me.ActiveCableLine IsNot Nothing Then
-                    Dim t = Me.ActiveCableLine.Clone(Me.ActiveDoc)
+                    Dim t As vdFigure = Me.ActiveCableLine.Clone(Me.ActiveDoc)
                     t.PenColor.SystemColor = Color.Lime
                     DrawMark(t, render)
                     Dim et As vdText
@@ -438,7 +438,7 @@ Partial Public Class CurveViewer
 
         ' The closest-point marker is drawn only on screen, with no overlay and no active
         ' setting being shown.
-        If render IsNot Nothing AndAlso _overlay Is Nothing AndAlso render.Display <> vdRender.DisplayMode.PrintMode AndAlso _ClosestPoint IsNot Nothing AndAlso _ActiveSetting Is Nothing AndAlso _ClosestPoint.visibility = vdFigure.VisibilityEnum.Visible Then
+        If render IsNot Nothing AndAlso _overlay Is Nothing AndAlso render.Display <> vdRender.DisplayMode.PRINT_MAX AndAlso _ClosestPoint IsNot Nothing AndAlso _ActiveSetting Is Nothing AndAlso _ClosestPoint.visibility = vdFigure.VisibilityEnum.Visible Then
 
 
             DrawCurvePoint(render)

@@ -119,7 +119,7 @@ Partial Public Class DrawingCommands
             If mLineWeightComboBox Is Nothing Then
                 mLineWeightComboBox = New vdLineWeightComboBox.vdLineWeightCombo()
                 mLineWeightComboBox.Name = "vdLineWeightCombo1"
-                mLineWeightComboBox.Size = New Size(150, 21)
+                mLineWeightComboBox.Size = New Drawing.Size(150, 21)
                 mLineWeightComboBox.LineWeightDocument = doc
                 host = New ToolStripControlHost(mLineWeightComboBox)
                 ' AutoSize is off so the host keeps the picker's fixed width.
@@ -132,7 +132,7 @@ Partial Public Class DrawingCommands
             If mLinetypeComboBox Is Nothing Then
                 mLinetypeComboBox = New vdLinetypeComboBox.vdLinetypeCombo()
                 mLinetypeComboBox.Name = "vdLineTypeCombo1"
-                mLinetypeComboBox.Size = New Size(200, 21)
+                mLinetypeComboBox.Size = New Drawing.Size(200, 21)
                 mLinetypeComboBox.LinetypesDocument = doc
                 host = New ToolStripControlHost(mLinetypeComboBox)
                 host.AutoSize = False
@@ -144,7 +144,7 @@ Partial Public Class DrawingCommands
             If mColorComboBox Is Nothing Then
                 mColorComboBox = New vdColorComboBox.vdColorCombo()
                 mColorComboBox.Name = "vdColorCombo1"
-                mColorComboBox.Size = New Size(271, 21)
+                mColorComboBox.Size = New Drawing.Size(271, 21)
                 mColorComboBox.ColorDocument = doc
                 host = New ToolStripControlHost(mColorComboBox)
                 host.AutoSize = False
@@ -160,7 +160,7 @@ Partial Public Class DrawingCommands
                     ToolStripLayers.Items.Insert(0, New ToolStripSeparator())
                     mLayersComboBox = New vdLayersComboBox.vdLayersCombo()
                     mLayersComboBox.Name = "vdLayersCombo1"
-                    mLayersComboBox.Size = New Size(300, 21)
+                    mLayersComboBox.Size = New Drawing.Size(300, 21)
                     mLayersComboBox.LayersDocument = doc
                     host = New ToolStripControlHost(mLayersComboBox)
                     host.AutoSize = False

@@ -212,9 +212,9 @@ Partial Public Class DrawingCommands
         End If
         ToolStripButtonPerpendicular.Enabled = OsnapsEnable
         If ToolStripButtonIntersectionPoint.Checked Then
-            ActiveDoc.osnapMode = ActiveDoc.osnapMode Or OsnapMode.ISECT
+            ActiveDoc.osnapMode = ActiveDoc.osnapMode Or OsnapMode.INTERS
         Else
-            ActiveDoc.osnapMode = ActiveDoc.osnapMode And Not OsnapMode.ISECT
+            ActiveDoc.osnapMode = ActiveDoc.osnapMode And Not OsnapMode.INTERS
         End If
         ToolStripButtonIntersectionPoint.Enabled = OsnapsEnable
         If ToolStripButtonCenterPoint.Checked Then
@@ -282,7 +282,7 @@ Partial Public Class DrawingCommands
         ToolStripButtonPerpendicular.Checked = ActiveDoc.osnapMode.HasFlag(OsnapMode.PER)
         ToolStripButtonPerpendicular.Enabled = Not (ActiveDoc.osnapMode = OsnapMode.DISABLE OrElse ActiveDoc.osnapMode = OsnapMode.NONE)
 
-        ToolStripButtonIntersectionPoint.Checked = ActiveDoc.osnapMode.HasFlag(OsnapMode.ISECT)
+        ToolStripButtonIntersectionPoint.Checked = ActiveDoc.osnapMode.HasFlag(OsnapMode.INTERS)
         ToolStripButtonIntersectionPoint.Enabled = Not (ActiveDoc.osnapMode = OsnapMode.DISABLE OrElse ActiveDoc.osnapMode = OsnapMode.NONE)
 
         ToolStripButtonCenterPoint.Checked = ActiveDoc.osnapMode.HasFlag(OsnapMode.CEN)

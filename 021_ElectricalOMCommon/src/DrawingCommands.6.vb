@@ -23,7 +23,7 @@ Partial Public Class DrawingCommands
             ' When no bounding-box corner is returned, the origin is used. Z is forced to 0 so the
             ' reference stays on the drawing plane.
             If bnds Is Nothing Then bnds = New gPoint() Else bnds.z = 0
-            ActiveDoc.InsUnits = vdDocument.InsUnitsEnum.insUnitsUnitless
+            ActiveDoc.InsUnits = vdDocument.InsUnitsEnum.Unspecified
             ' Everything up to the matching close after the Try block becomes one undo step. This
             ' holds even when the insert fails, because the group is closed outside the Try.
             ActiveDoc.UndoHistory.PushEnable(True)
@@ -87,9 +87,9 @@ Partial Public Class DrawingCommands
 
                 End Try
 
-                ActiveDoc.lunits.UType = LUnits.LUnitType.lutDECIMAL
+                ActiveDoc.lunits.UType = LUnits.LUnitType.lu_Decimal
                 ActiveDoc.lunits.Precision = 4
-                ActiveDoc.lunits.ZerosSuppression = LUnits.LZeroSuppression.Trailing
+                ActiveDoc.lunits.ZerosSuppression = LUnits.LZeroSuppression.DecimalTrailing
 
                 ActiveDoc.ZoomWindow(xr.BoundingBox.Min, xr.BoundingBox.Max)
                 ' Zooms to the insert and then widens the view by 15% to leave a margin around it.

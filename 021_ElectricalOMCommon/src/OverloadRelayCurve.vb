@@ -415,7 +415,7 @@ Public Class OverloadRelayCurve
         ' and the motor's starting curve counts as a trip at start, wherever it lies.
         If overload Is Nothing OrElse motor Is Nothing OrElse motor.PolylineMaxCurve Is Nothing Then Return True
         Dim inters_ As New MiviTro.Geometry.gPoints
-        Return Not overload.PolylineMinCurve.IntersectWith(motor.PolylineMaxCurve, MiviTro.Professional.Constants.VdConstInters.VdIntOnBothFigs, inters_)
+        Return Not overload.PolylineMinCurve.IntersectWith(motor.PolylineMaxCurve, MiviTro.Professional.Constants.VdConstInters.VdIntOnBothOperands, inters_)
     End Function
 
     ''' <summary>The polyline of a device's slowest curve, for selectivity: MaxCurveSelectivity when set, else MaxCurve.</summary>
@@ -457,7 +457,7 @@ Public Class OverloadRelayCurve
         Dim inters_ As New MiviTro.Geometry.gPoints
         ' The fastest band curve is tested against the device's slowest curve. Of several
         ' crossings the largest current is kept, so the band runs up to the last one.
-        If Not band.PolylineMinCurve.IntersectWith(protectingSlowest, MiviTro.Professional.Constants.VdConstInters.VdIntOnBothFigs, inters_) OrElse inters_.Count = 0 Then Return band
+        If Not band.PolylineMinCurve.IntersectWith(protectingSlowest, MiviTro.Professional.Constants.VdConstInters.VdIntOnBothOperands, inters_) OrElse inters_.Count = 0 Then Return band
         Dim xc As Double = 0
         For i As Integer = 0 To inters_.Count - 1
             xc = Math.Max(xc, TimeAmparesCurve.getCurvePointValuesFromGpoint(inters_(i)).x)
@@ -527,12 +527,12 @@ Public Class OverloadRelayCurve
         ' This vertical closes the band on its left, from the chart bottom up to the first
         ' point of the slowest curve. An upstream curve crossing it is reported at that
         ' point's current.
-        If New MiviTro.Professional.vdFigures.vdLine(Nothing, TimeAmparesCurve.GetGpointFromCurvePoint(base_.x, TimeAmparesCurve.minY), TimeAmparesCurve.GetGpointFromCurvePoint(base_.x, base_.y)).IntersectWith(test_, MiviTro.Professional.Constants.VdConstInters.VdIntOnBothFigs, inters_) AndAlso inters_.Count > 0 Then
+        If New MiviTro.Professional.vdFigures.vdLine(Nothing, TimeAmparesCurve.GetGpointFromCurvePoint(base_.x, TimeAmparesCurve.minY), TimeAmparesCurve.GetGpointFromCurvePoint(base_.x, base_.y)).IntersectWith(test_, MiviTro.Professional.Constants.VdConstInters.VdIntOnBothOperands, inters_) AndAlso inters_.Count > 0 Then
             at = base_.x
             Return False
         End If
         inters_ = New MiviTro.Geometry.gPoints
-        If Not band.PolylineMaxCurve.IntersectWith(test_, MiviTro.Professional.Constants.VdConstInters.VdIntOnBothFigs, inters_) OrElse inters_.Count = 0 Then Return True
+        If Not band.PolylineMaxCurve.IntersectWith(test_, MiviTro.Professional.Constants.VdConstInters.VdIntOnBothOperands, inters_) OrElse inters_.Count = 0 Then Return True
         ' Past the vertical, at is the lowest current among all crossings with the slowest
         ' curve.
         at = Double.MaxValue

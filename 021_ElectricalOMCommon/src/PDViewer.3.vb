@@ -141,7 +141,7 @@ Partial Public Class PDViewer
             For Each ent As vdFigure In block.Entities
                 If ent IsNot Nothing Then
                     If IsCadBlack(ent.PenColor) Then
-                        ent.PenColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.adcByBlock)
+                        ent.PenColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.ByBlock)
                     End If
                 End If
             Next
@@ -165,7 +165,7 @@ Partial Public Class PDViewer
             Dim mid = f.BoundingBox.MidPoint
             ' Only the bounding box midpoint is tested, so a figure counts as inside when its
             ' centre is inside, however much of it overlaps.
-            Dim inWhiteFill = explodeBoxes.Any(Function(b) b.Contains(mid))
+            Dim inWhiteFill = explodeBoxes.Any(Function(b) b.PointInBox(mid))
             If TypeOf f Is vdText AndAlso DirectCast(f, vdText).BackGroundMask AndAlso IsWhite(DirectCast(f, vdText).BackGroundMaskColor) Then inWhiteFill = True
             If TypeOf f Is vdMText AndAlso DirectCast(f, vdMText).BackGroundMask AndAlso IsWhite(DirectCast(f, vdMText).BackGroundMaskColor) Then inWhiteFill = True
             Dim txt = TypeOf f Is vdText OrElse TypeOf f Is vdMText
@@ -191,10 +191,10 @@ Partial Public Class PDViewer
     ''' Only explicit RGB colours are checked, so ByLayer, ByBlock and Nothing never count as black.
     ''' </summary>
     Private Shared Function IsCadBlack(c As vdColor) As Boolean
-        Return c IsNot Nothing AndAlso c.ColorFlag = vdColor.ColorType.adcByColor AndAlso c.SystemColor.R = 0 AndAlso c.SystemColor.G = 0 AndAlso c.SystemColor.B = 0
+        Return c IsNot Nothing AndAlso c.ColorFlag = vdColor.ColorType.ByColor AndAlso c.SystemColor.R = 0 AndAlso c.SystemColor.G = 0 AndAlso c.SystemColor.B = 0
     End Function
     Private Shared Function IsWhite(c As vdColor) As Boolean
-        Return c IsNot Nothing AndAlso c.ColorFlag = vdColor.ColorType.adcByColor AndAlso c.SystemColor.R = 255 AndAlso c.SystemColor.G = 255 AndAlso c.SystemColor.B = 255
+        Return c IsNot Nothing AndAlso c.ColorFlag = vdColor.ColorType.ByColor AndAlso c.SystemColor.R = 255 AndAlso c.SystemColor.G = 255 AndAlso c.SystemColor.B = 255
     End Function
     Private Sub ToolStripButtonCancel_Click(sender As Object, e As EventArgs) Handles ToolStripButtonCancel.Click
         If CurveViewer1.None Then Exit Sub

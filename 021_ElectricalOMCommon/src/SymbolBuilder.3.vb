@@ -254,7 +254,7 @@ Partial Public Class SymbolBuilder
 
         ActiveDoc.CCS_CursorPos()
 
-        selEnt = ActiveDoc.Model.GetEntityFromPoint(point, ActiveDoc.GlobalRenderProperties.PickSize)
+        selEnt = ActiveDoc.Model.GetEntityFromPoint(point, ActiveDoc.GlobalRenderProperties.PickSize, False)
         ' Only single-line and multi-line text open the editor. The dialog is modal, so editing
         ' finishes before the double-click returns.
         If TypeOf selEnt Is vdMText Or TypeOf selEnt Is vdText Then

@@ -244,7 +244,7 @@ Partial Public Class SymbolBuilder
                     Dim PageBox = getPageBox()
                     ' A negative width makes the rectangle extend left of the origin. A page 420
                     ' wide spans x from -420 to 0.
-                    FrameRect = New vdRect(ActiveDoc, New gPoint, -PageBox.Width, PageBox.Height)
+                    FrameRect = New vdRect(ActiveDoc, New gPoint, -PageBox.Width, PageBox.Height, 0)
                     ' It is inserted at index 0. The Entities(0)/(1) point lookups run only when
                     ' not building a frame, so they are unaffected.
                     ActiveDoc.Model.Entities.InsertAt(0, FrameRect)
@@ -323,7 +323,7 @@ Partial Public Class SymbolBuilder
         ' The button Tag must contain ":". The first part is the text and the second the next
         ' constructor argument; anything after a second ":" is ignored. The text starts at the
         ' lower right of the current drawing.
-        Dim mtext As New vdMText(ActiveDoc, sender.Tag.ToString.Split(":")(0), ActiveDoc.Model.Entities.GetBoundingBox.LowerRight, sender.Tag.ToString.Split(":")(1))
+        Dim mtext As New vdMText(ActiveDoc, sender.Tag.ToString.Split(":")(0), ActiveDoc.Model.Entities.GetBoundingBox(True, True).LowerRight, sender.Tag.ToString.Split(":")(1))
         mtext.PenColor.ByBlock = True
         ActiveDoc.Model.Entities.AddItem(mtext)
 
@@ -334,7 +334,7 @@ Partial Public Class SymbolBuilder
         ' removes the new text.
         Dim orthomode As Boolean = ActiveDoc.OrthoMode
         ActiveDoc.OrthoMode = False
-        If Not ActiveDoc.CommandAction.CmdMove(selection, mtext.InsertionPoint) Then
+        If Not ActiveDoc.CommandAction.CmdMove(selection, mtext.InsertionPoint, Nothing) Then
             ActiveDoc.Model.Entities.RemoveItem(mtext)
             ActiveDoc.Redraw(True)
         End If
@@ -362,7 +362,7 @@ Partial Public Class SymbolBuilder
             Dim selection As New vdSelection
             selection.Add(Logo)
             ActiveDoc.Redraw(True)
-            If Not ActiveDoc.CommandAction.CmdMove(selection, Logo.InsertionPoint) Then
+            If Not ActiveDoc.CommandAction.CmdMove(selection, Logo.InsertionPoint, Nothing) Then
                 ActiveDoc.Model.Entities.RemoveItem(Logo)
                 ActiveDoc.Redraw(True)
             End If

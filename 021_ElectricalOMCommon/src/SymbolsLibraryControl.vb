@@ -114,7 +114,7 @@ Public Class SymbolsLibraryControl
         ListView1.Items.Clear()
         If Not ListView1.LargeImageList Is Nothing Then ListView1.LargeImageList.Dispose()
         Dim imgl As New ImageList
-        imgl.ImageSize = New Point(50, 50)
+        imgl.ImageSize = New Drawing.Point(50, 50)
         imgl.ColorDepth = ColorDepth.Depth4Bit
         For Each bl As MiviTro.Professional.vdPrimaries.vdBlock In SymbolsDocumentComponent.Document.Blocks
 
@@ -643,7 +643,7 @@ Public Class SymbolsLibraryControl
                                 If TypeOf xP.PropValue Is gPoint Then
                                     ' A gPoint value is copied, so the project block gets its own
                                     ' point rather than the library's instance.
-                                    pr.PropValue = New gPoint(xP.PropValue)
+                                    pr.PropValue = New gPoint(CType(xP.PropValue, gPoint))
                                 Else
                                     pr.PropValue = xP.PropValue
                                 End If

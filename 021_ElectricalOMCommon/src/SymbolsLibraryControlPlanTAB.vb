@@ -358,7 +358,7 @@ Public Class SymbolsLibraryControlPlanTAB
 
 
             Dim imlist As New ImageList()
-            imlist.ImageSize = New Point(50, 50)
+            imlist.ImageSize = New Drawing.Point(50, 50)
             imlist.ColorDepth = ColorDepth.Depth4Bit
             lst.LargeImageList = imlist
             imageLists_Of_listViews.Add(lst, imlist)

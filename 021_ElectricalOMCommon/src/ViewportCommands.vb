@@ -269,7 +269,7 @@ Public Class ViewportCommands
         Else
             Dim c1 As gPoint = Nothing
             If doc.ActionUtility.getUserPoint(c1) <> StatusCode.Success OrElse c1 Is Nothing Then Return Nothing
-            Dim got = doc.ActionUtility.getUserActionEntity(New ActionRect(c1, doc.ActionLayout))
+            Dim got = doc.ActionUtility.getUserActionEntity(New ActionRect(c1, doc.ActionLayout, Nothing))
             Dim rot As Double, dx As Double, dy As Double
             If TypeOf got Is Vector Then
                 ' The rectangle action can return a Vector packing rotation in x, width in y and

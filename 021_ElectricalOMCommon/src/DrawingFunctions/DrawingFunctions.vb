@@ -12,7 +12,7 @@ Public Module DrawingFunctions
     ''' </summary>
     Public ACTION_UNDER_WALL As Boolean
     Public ACTION_WALL_THICKNESS As Double = 0.3
-    Public ACTION_WALL_JUSTIFICATION As MiviTro.Professional.Constants.VdConstMultilineJustification = MiviTro.Professional.Constants.VdConstMultilineJustification.VdConstMlJCentre
+    Public ACTION_WALL_JUSTIFICATION As MiviTro.Professional.Constants.VdConstMultilineJustification = MiviTro.Professional.Constants.VdConstMultilineJustification.Middle
     Public ACTION_SCALE_XREF As Boolean
     Public ACTION_UNDER_RECCOLUMN As Boolean
     Public ACTION_UNDER_ROOM As Boolean
@@ -553,7 +553,7 @@ Public Module DrawingFunctions
                             ' The header is a single fixed English string and is not switched with
                             ' lang.
                             Dim mtx = New MiviTro.Professional.vdFigures.vdMText(doc, "REVISION  -  BY  -  DATE  -  COMMENT", rr2.BoundingBox.MidPoint + New MiviTro.Geometry.gPoint(0, holder), holder)
-                            mtx.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdTextAlignMiddle
+                            mtx.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdTextHorCenter
                             e.Add(mtx)
                             mtx.XProperties("_leg_tbl") = True
                             legendTableOBJ.Add(mtx)

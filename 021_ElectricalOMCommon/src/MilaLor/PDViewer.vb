@@ -120,7 +120,7 @@ Partial Public Class PDViewer
             prDoc.PrintController.OnStartPrint(prDoc, prE)
             pr.SetLayout(Me.CurveViewer1.ActiveDoc.Model)
             pr.CenterDrawingToPaper()
-            pr.PrintOutPage()
+            pr.PrintOut()
             ' Existing layouts are cleared so the second page holds only the generated "Settings"
             ' layout.
             Me.CurveViewer1.ActiveDoc.LayOuts.RemoveAll()
@@ -165,7 +165,7 @@ Partial Public Class PDViewer
             lay.ZoomExtents()
             pr.SetLayout(lay)
             pr.CenterDrawingToPaper()
-            pr.PrintOutPage()
+            pr.PrintOut()
             prDoc.PrintController.OnEndPrint(prDoc, prE)
             For Each curve In Me.CurveViewer1.CurveInstances
                 If curve.DeviceSettings IsNot Nothing Then
