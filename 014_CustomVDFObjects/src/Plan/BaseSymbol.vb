@@ -1807,6 +1807,12 @@ Namespace Plan
 
         End Property
 
+        ' Registers the type with the document's activator so the document can create it when reading.
+        Protected Overrides Sub OnDocumentSelected(document As vdDocument)
+            MyBase.OnDocumentSelected(document)
+            If document IsNot Nothing Then document.Activator.AddType(Me.GetType())
+        End Sub
+
     End Class
 
 

@@ -11,6 +11,10 @@ Public Class LegendSpage
 
     Private _insert As vdInsert
 
+    ' For the document's reader.
+    Private Sub New()
+    End Sub
+
     Public Sub New(ByVal doc As vdDocument, ByVal i As vdInsert)
         SetUnRegisterDocument(doc)
         setDocumentDefaults()
@@ -35,6 +39,24 @@ Public Class LegendSpage
 
         ' The stored insert goes after the base shape's entities on every fill.
         entities.Add(_insert)
+    End Sub
+
+    Public Overrides Sub Serialize(ByVal serializer As MiviTro.Serialize.Serializer)
+        MyBase.Serialize(serializer)
+        serializer.Serialize(_insert, "_insert")
+    End Sub
+
+    Public Overrides Function DeSerialize(ByVal deserializer As MiviTro.Serialize.DeSerializer, ByVal fieldname As String, ByVal value As Object) As Boolean
+        If MyBase.DeSerialize(deserializer, fieldname, value) Then Return True
+        If fieldname <> "_insert" Then Return False
+        _insert = value
+        Return True
+    End Function
+
+    ' Registers the type with the document's activator so the document can create it when reading.
+    Protected Overrides Sub OnDocumentSelected(document As vdDocument)
+        MyBase.OnDocumentSelected(document)
+        If document IsNot Nothing Then document.Activator.AddType(Me.GetType())
     End Sub
 End Class
 End Namespace
