@@ -1,9 +1,12 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Windows.Forms;
 using MiviTro.Geometry;
+using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
+using MiviTro.Professional.vdPrimaries;
 using MiviTro.Render;
 using Xunit;
 
@@ -43,6 +46,67 @@ namespace Engine.Satellites.Tests
                     Assert.False(framed.CommandLine.ExecuteCommand("nosuchcommand"));
                     form.Close();
                 }
+            }
+            finally
+            {
+                try { Directory.Delete(folder, true); } catch { }
+            }
+        }
+
+        [Fact]
+        public void FramedControlDrawsALineFromTypedPointsAndShowsItInItsPropertyGrid()
+        {
+            string folder = Path.Combine(Path.GetTempPath(), "framed_" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(folder);
+            try
+            {
+                File.WriteAllText(Path.Combine(folder, "Commands.txt"),
+                    "line,l,MiviTro.dll,MiviTro.Professional.ActionUtilities.vdCommandAction,LineEx\r\n");
+                // Typed one entry a tick, as a user types them: the command, two points, Enter on an empty line
+                // (ends the command), then Escape (cancels whatever still waits, so the form can close).
+                string[] typed = { "line\r", "0,0\r", "10,5\r", "\r", "\x1b" };
+                int next = 0;
+                vdDocument doc = null;
+                vdFigure[] drawn = null;
+                object shown = null;
+                using (Form form = new Form())
+                using (Timer timer = new Timer())
+                {
+                    vdControls.vdFramedControl framed = new vdControls.vdFramedControl();
+                    framed.Dock = DockStyle.Fill;
+                    framed.BaseControl.EnableAutoGripOn = true; // as the program's forms set it: picked figures get grips
+                    form.Controls.Add(framed);
+                    timer.Interval = 100;
+                    timer.Tick += delegate
+                    {
+                        if (next < typed.Length)
+                        {
+                            foreach (char c in typed[next++])
+                                framed.CommandLine.SendKeyPress(new KeyPressEventArgs(c));
+                            return;
+                        }
+                        timer.Stop();
+                        // Selecting the drawn line hands the selection to the property grid.
+                        drawn = doc.Model.Entities.Cast<vdFigure>().ToArray();
+                        if (drawn.Length > 0)
+                            doc.GetGripSelection().AddItem(drawn[0], true, vdSelection.AddItemCheck.Nochecking);
+                        shown = framed.vdGrid.SelectedObject;
+                        form.Close();
+                    };
+                    form.Shown += delegate
+                    {
+                        doc = framed.BaseControl.ActiveDocument;
+                        doc.New();
+                        framed.CommandLine.LoadCommands(folder + Path.DirectorySeparatorChar, "Commands.txt");
+                        timer.Start();
+                    };
+                    Application.Run(form);
+                }
+                vdLine line = Assert.IsType<vdLine>(Assert.Single(drawn));
+                Assert.Equal(new gPoint(0, 0, 0), line.StartPoint);
+                Assert.Equal(new gPoint(10, 5, 0), line.EndPoint);
+                // The grid shows the figures of the selection.
+                Assert.Same(line, Assert.Single(Assert.IsType<object[]>(shown)));
             }
             finally
             {

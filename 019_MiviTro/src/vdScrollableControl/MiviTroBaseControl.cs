@@ -1,6 +1,6 @@
 // The drawing control that hosts a document (MiviTro.Professional.Control.MiviTroBaseControl). The sources use it in
 // vdScrollableControl, vdFramedControl and the VB forms but hold no copy of it: written from those callers. It hands
-// its paint, size, mouse, keyboard, focus and drag messages to the active layout of its document (the layout's
+// its paint, size, mouse, keyboard, focus, drag and idle messages to the active layout of its document (the layout's
 // Paint/Resize/Mouse*/Key*/Drag* methods), raises them first as its vd* events (a handler can cancel), and raises
 // the document's events again as its own.
 using System;
@@ -131,10 +131,18 @@ namespace MiviTro.Professional.Control
             if (DesignMode) return;
             mDocument.ActionControl = this;
             mDocument.Redraw(true);
+            Application.Idle += OnApplicationIdle;
+        }
+
+        /// <summary>The layout's actions get their idle call (and, off Windows, the queued command-line strings).</summary>
+        void OnApplicationIdle(object sender, EventArgs e)
+        {
+            if (Layout != null) Layout.OnIdle(this);
         }
 
         protected override void OnHandleDestroyed(EventArgs e)
         {
+            Application.Idle -= OnApplicationIdle;
             if (vdHandleDestroyed != null) vdHandleDestroyed(e);
             if (!DesignMode && Layout != null) Layout.HandleDestroyed(this, e);
             base.OnHandleDestroyed(e);

@@ -20,7 +20,8 @@ namespace MiviTro.Professional.vdPrimaries
 
         /// <summary>
         /// The layout's figures, section clips and measured grid belong to the document the
-        /// layout belongs to (registered with it, or not, as the layout is).
+        /// layout belongs to (registered with it, or not, as the layout is); its action stack gets
+        /// its base action, as a viewport's does.
         /// </summary>
         internal override bool SetDocument(vdDocument document, bool isDocumentUnregister)
         {
@@ -28,6 +29,7 @@ namespace MiviTro.Professional.vdPrimaries
             Entities.SetDocument(document, isDocumentUnregister);
             Sections.SetDocument(document, isDocumentUnregister);
             if (GridMeasure != null) GridMeasure.SetDocument(document, isDocumentUnregister);
+            InitActions();
             return true;
         }
 
