@@ -35,10 +35,15 @@ namespace MiviTro.Professional.vdObjects
         }
 
         /// <summary>While the top entry is true, figure draw events are not raised.</summary>
-        internal Stack<bool> FreezeEntityDrawEvents
+        public Stack<bool> FreezeEntityDrawEvents
         {
             get { return mFreezeEntityDrawEvents; }
         }
+
+        /// <summary>The active layout's cursor positions (see vdLayout.CursorPos, CursorPosCCS, CCS_CursorPos).</summary>
+        public gPoint CursorPos(System.Drawing.Point gdilocation) { return ActiveLayOut.CursorPos(gdilocation); }
+        public gPoint CursorPosCCS(System.Drawing.Point gdilocation) { return ActiveLayOut.CursorPosCCS(gdilocation); }
+        public gPoint CCS_CursorPos() { return ActiveLayOut.CCS_CursorPos(); }
 
         /// <summary>The window message that makes the waiting action parse the next queued command string.</summary>
         static int mActionParseUserVdrawMessage = 0;
