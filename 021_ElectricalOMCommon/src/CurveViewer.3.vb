@@ -63,17 +63,17 @@ Partial Public Class CurveViewer
             logScale.LabelX = "Current - I (A)" + If(SelectedCircuit IsNot Nothing, " @" & Math.Round(SelectedCircuit.getVoltsForPDSelection()) & "V", If(SelectedSupply IsNot Nothing, " @" & If(SelectedSupply.UseEACProtection AndAlso Not SelectedSupply.MVUseArcFlash, Math.Round(SelectedSupply.getVoltsForPDSelection()), SelectedSupply.PrimaryVoltage * 1000) & "V", ""))
             logScale.LabelY = "Time - t (s)"
             logScale.IsTimeCurrent = True
-            logScale.AxesStyle = LogarithmicScale.EnumAxesStyle.TimeCurrent
+            logScale.AxesStyle = LogarithmicScale.EnumAxesStyle.Number
 
         ElseIf ct = EnumCurveTypes.Letthrough Then
             logScale.LabelX = "Prospective Fault Current (A)"
             logScale.LabelY = "Energy Let-through I²t (A²s)"
-            logScale.AxesStyle = LogarithmicScale.EnumAxesStyle.IItALog
+            logScale.AxesStyle = LogarithmicScale.EnumAxesStyle.Power
 
         ElseIf ct = EnumCurveTypes.CurrentLimiting Then
             logScale.LabelX = "Prospective Fault Current (A)"
             logScale.LabelY = "Limited Peak Fault Current (A)"
-            logScale.AxesStyle = LogarithmicScale.EnumAxesStyle.IItALog
+            logScale.AxesStyle = LogarithmicScale.EnumAxesStyle.Power
 
         End If
 

@@ -660,7 +660,7 @@ Partial Public Class DrawingCommands
                             result = ActiveDoc.CommandAction.CmdScale(tmpSSET, "USER", "USER")
                             ' This resets to plain Scale, not to the mode that was active
                             ' before the command.
-                            ActiveDoc.ActionScaleMode = ActionGetTranfromSelection.ScaleModeFlag.Scale
+                            ActiveDoc.ActionScaleMode = ActionGetTranfromSelection.ScaleModeFlag.Default
                         ElseIf commandname.Contains("scale") Then
                             result = ActiveDoc.CommandAction.CmdScale(tmpSSET, "USER", "USER")
                         ElseIf commandname.Contains("mirror") Then

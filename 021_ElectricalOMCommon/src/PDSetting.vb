@@ -281,7 +281,7 @@ Public Class PDSetting
                     ' The band starts from the min vertices, but its vertex list is replaced with
                     ' the full outline a few lines later.
                     CurveInstance.FigureEarthWithHatch = New MiviTro.Professional.vdFigures.vdPolyline(CurveInstance.CurveViewer.ActiveDoc, vtss_min)
-                    CurveInstance.FigureEarthWithHatch.HatchProperties = New MiviTro.Professional.vdObjects.vdHatchProperties(MiviTro.Professional.Constants.VdConstFill.VdFillHatch)
+                    CurveInstance.FigureEarthWithHatch.HatchProperties = New MiviTro.Professional.vdObjects.vdHatchProperties(MiviTro.Professional.Constants.VdConstFill.VdFillModeSolid)
                     CurveInstance.FigureEarthWithHatch.HatchProperties.Solid2dTransparency = 50
                     CurveInstance.FigureEarthWithHatch.HatchProperties.FillColor.SystemColor = CurveInstance.Color
                     CurveInstance.FigureEarthWithHatch.PenColor.SystemColor = CurveInstance.Color

@@ -89,7 +89,7 @@ Partial Public Class PDViewer
                             ' range and time-current flag are copied from the source figure before
                             ' Update redraws it.
                             Dim LogarScale1 As CustomVDFObjects.LogarithmicScale = DirectCast(figure.Clone(Doc.Document), CustomVDFObjects.LogarithmicScale)
-                            LogarScale1.TextColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.adcForeground)
+                            LogarScale1.TextColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.Foreground)
                             LogarScale1.maxX = DirectCast(figure, CustomVDFObjects.LogarithmicScale).maxX
                             LogarScale1.maxY = DirectCast(figure, CustomVDFObjects.LogarithmicScale).maxY
                             LogarScale1.IsTimeCurrent = DirectCast(figure, CustomVDFObjects.LogarithmicScale).IsTimeCurrent
@@ -171,17 +171,17 @@ Partial Public Class PDViewer
             Dim txt = TypeOf f Is vdText OrElse TypeOf f Is vdMText
             ' Study frame inserts always get the foreground colour, wherever they lie.
             If CurveViewer.IsStudyFrameInsert(f) Then
-                f.PenColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.adcForeground)
+                f.PenColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.Foreground)
             ElseIf TypeOf f Is vdInsert Then
                 ' On white, inserts are set to black so that their ByBlock contents print black.
                 ' Elsewhere they follow the foreground colour.
-                f.PenColor = If(inWhiteFill, New vdObjects.vdColor(Color.Black), New vdObjects.vdColor(vdObjects.vdColor.ColorType.adcForeground))
+                f.PenColor = If(inWhiteFill, New vdObjects.vdColor(Color.Black), New vdObjects.vdColor(vdObjects.vdColor.ColorType.Foreground))
 
             ElseIf Not inWhiteFill Then
                 ' Figures inside white areas keep their colour. Outside them, black pens and text
                 ' with colour flag 192 switch to foreground.
                 If IsCadBlack(f.PenColor) OrElse (txt AndAlso f.PenColor.ColorFlag = 192) Then
-                    f.PenColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.adcForeground)
+                    f.PenColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.Foreground)
                 End If
             End If
             f.Update()

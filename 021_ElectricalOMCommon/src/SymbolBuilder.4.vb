@@ -372,7 +372,7 @@ Partial Public Class SymbolBuilder
 
     Private Sub ActiveDoc_OnFilterFigure(ByVal sender As Object, ByVal JobId As MiviTro.Professional.Constants.VdConstFilterFig, ByVal fig As MiviTro.Professional.vdPrimaries.vdFigure, ByRef cancel As Boolean) Handles ActiveDoc.OnFilterFigure
         ' For the frame rectangle, every filter job except select and deselect is cancelled.
-        If FromFrame AndAlso fig Is FrameRect AndAlso JobId <> VdConstFilterFig.vdFigSelected AndAlso JobId <> VdConstFilterFig.vdFigDeselected Then
+        If FromFrame AndAlso fig Is FrameRect AndAlso JobId <> VdConstFilterFig.FILTERFIG_SELECT AndAlso JobId <> VdConstFilterFig.FILTERFIG_DESELECT Then
             cancel = True
         End If
     End Sub

@@ -54,6 +54,16 @@ namespace MiviTro.Render
             BOUNDINGBOX = 5,
             SCAN_ENTITIES = 6,
             EXPLODE = 7,
+            /// <summary>Drawing for a rendered (non-interactive) image.</summary>
+            Render = 8,
+            /// <summary>Pen-style and legend modes of plotted output; IsPrinting is true for them.</summary>
+            ModePenStyleBlackOnWhite = 9,
+            ModeLegend = 10,
+            ModeLegendInBaseColor = 11,
+            ModeLegendInPlotStyleOrMonoColor = 12,
+            ModePenStyleMonoColor = 13,
+            ModePenStyleBaseColor = 14,
+            ModePenStyleInPlotStyle = 15,
         }
         public enum VdConstPerspectiveMod
         {
@@ -416,7 +426,7 @@ namespace MiviTro.Render
         public virtual vdRender LayoutRender { get { return mLayoutRender; } set { mLayoutRender = value; } }
         public virtual IvdOpenGLRender OpenGLRender { get { return this as IvdOpenGLRender; } }
         public virtual bool IsOpenGLRender { get { return OpenGLRender != null; } }
-        public virtual bool IsPrinting { get { return mPrinterObject != null || Display == DisplayMode.PRINT_MAX; } }
+        public virtual bool IsPrinting { get { return mPrinterObject != null || Display == DisplayMode.PRINT_MAX || Display >= DisplayMode.ModePenStyleBlackOnWhite; } }
         public virtual float DpiY
         {
             get

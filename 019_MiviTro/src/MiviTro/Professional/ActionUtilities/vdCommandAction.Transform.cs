@@ -206,9 +206,24 @@ namespace MiviTro.Professional.ActionUtilities
             double factor;
             if (IsObjectUser(ScaleFactor))
             {
+                // ScaleReference: the distance from the base point to a first pick is the
+                // reference length that the picked or typed scale is divided by.
+                double reference = 1.0;
+                if (Document.ActionScaleMode == ActionGetTranfromSelection.ScaleModeFlag.ScaleReference)
+                {
+                    gPoint refPt = GetPointArgument(ScaleFactor, "Reference Length:");
+                    reference = refPt == null ? 0.0 : basePt.Distance3D(refPt);
+                    if (reference == 0.0)
+                    {
+                        Document.RaiseActionError("CmdScale");
+                        return false;
+                    }
+                }
                 Prompt("Scale Factor:");
                 ActionGetTranfromSelection action = new ActionGetTranfromSelection(basePt, Document.ActiveLayOut,
                     Document.Selections.Add(PreviousSelectionName), ActionTransformParameter.ScaleXY);
+                if (reference != 1.0)
+                    action.SetScaleMode(ActionGetTranfromSelection.ScaleModeFlag.ScaleReference, reference);
                 Document.ActionAdd(action);
                 StatusCode ret = Document.ActionWaitToFinish(action, true);
                 Prompt(null);
@@ -216,7 +231,7 @@ namespace MiviTro.Professional.ActionUtilities
                 if (value is double)
                     factor = (double)value;
                 else if (value is gPoint)
-                    factor = basePt.Distance3D((gPoint)value);
+                    factor = basePt.Distance3D((gPoint)value) / reference;
                 else
                 {
                     Document.RaiseActionError("CmdScale");

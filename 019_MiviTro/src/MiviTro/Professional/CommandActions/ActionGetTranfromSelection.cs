@@ -65,6 +65,12 @@ namespace MiviTro.Professional.CommandActions
             /// to distance value on the larger side of the Width or Height.
             /// </summary>
             FitToUserDefine = 2,
+
+            /// <summary>
+            /// The scale function divides the picked distance by a reference length picked first,
+            /// so the reference length becomes the picked length.
+            /// </summary>
+            ScaleReference = 3,
         }
         internal void SetScaleMode(ScaleModeFlag scalemode, double _refscale = 1)
         {
@@ -85,7 +91,7 @@ namespace MiviTro.Professional.CommandActions
                         }
                     }
                 }
-                else if (scalemode == ScaleModeFlag.FitToUserDefine)
+                else if (scalemode == ScaleModeFlag.FitToUserDefine || scalemode == ScaleModeFlag.ScaleReference)
                     scalemult = 1.0 / _refscale;
             }
         }

@@ -46,6 +46,11 @@ namespace MiviTro.Professional.Constants
         /// </summary>
 
         FILTERFIG_OBJECT_SNAPS = 206,
+
+        /// <summary>
+        /// Constant specifying filtering of entities over the removal from a selection.
+        /// </summary>
+        FILTERFIG_DESELECT = 207,
        
     }
 }

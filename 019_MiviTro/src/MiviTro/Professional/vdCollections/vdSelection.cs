@@ -303,7 +303,11 @@ namespace MiviTro.Professional.vdCollections
 			Nochecking = 0,
 			RemoveInVisibleEntities = 1,
 			RemoveLockLayerEntities = 2,
-			RemoveInVisibleAndLockLayer = 3
+			RemoveInVisibleAndLockLayer = 3,
+			/// <summary>
+			/// A figure already in the selection is not added again, as with checkExisting.
+			/// </summary>
+			AddOnlyNewItems = 4
 		}
 
 		public vdSelection(string name) 
@@ -418,7 +422,7 @@ namespace MiviTro.Professional.vdCollections
 
             // An existing member counts as success and fires no events. Callers get true whether
             // the figure was added now or was already present.
-            if (checkExisting)
+            if (checkExisting || (checking & AddItemCheck.AddOnlyNewItems) == AddItemCheck.AddOnlyNewItems)
                 if (FindItem(value)) return true;
 
             //the entity if is dependent will update the property selection list e.g vdTable

@@ -655,6 +655,18 @@ namespace MiviTro.Professional.vdObjects
             int hx = (int)Math.Round(ps.HardMarginX), hy = (int)Math.Round(ps.HardMarginY);
             mHardmargins = new MARGINS(hx, hy, hx, hy);
         }
+        /// <summary>A print document for the printer, paper and orientation of these settings.</summary>
+        public PrintDocument UpdatePrinterFromProperties()
+        {
+            return CreatePrintDocument();
+        }
+        /// <summary>Takes document name, printer, paper, orientation and margins from the print document.</summary>
+        public void UpdatePropertiesFromPrinter(PrintDocument pd)
+        {
+            if (pd == null) return;
+            mDocumentName = pd.DocumentName ?? "";
+            TakePageSettings(pd.DefaultPageSettings, pd.PrinterSettings);
+        }
         /// <summary>Takes printer, paper, orientation and hard margins from the default printer.</summary>
         public void UpdatePropertiesFromDefaultPrinter()
         {

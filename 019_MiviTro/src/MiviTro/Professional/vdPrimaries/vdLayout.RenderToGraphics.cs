@@ -43,5 +43,13 @@ namespace MiviTro.Professional.vdPrimaries
             render.graphics = null;
             render.Destroy(false);
         }
+
+        /// <summary>Draws the layout's view as it is into the whole bitmap.</summary>
+        public void RenderToBitmap(Bitmap bmp)
+        {
+            if (bmp == null) return;
+            using (Graphics gr = Graphics.FromImage(bmp))
+                RenderToGraphics(gr, null, bmp.Width, bmp.Height);
+        }
     }
 }
