@@ -29,6 +29,12 @@ Friend Module Ui
                         End Sub) With {.IsBackground = True}
                     _thread.SetApartmentState(ApartmentState.STA)
                     _thread.Start()
+                    ' Ends the UI thread before the runtime shuts down: Mono can abort the process
+                    ' while aborting a thread that still waits for work.
+                    AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                                        _queue.CompleteAdding()
+                                                                        _thread.Join(5000)
+                                                                    End Sub
                 End If
             End SyncLock
             _queue.Add(
