@@ -956,7 +956,7 @@ Public Class ArcCalc
         V600
         V2700
         V14300
-        Variable600
+        Variable600 = V600
     End Enum
 
     Public Property EquipmentID As String
