@@ -1,7 +1,9 @@
 using System;
 using System.IO;
+using System.Linq;
 using MiviTro.Geometry;
 using MiviTro.Professional.Components;
+using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
 using MiviTro.Professional.vdPrimaries;
@@ -129,6 +131,47 @@ namespace Engine.Satellites.Tests
             Assert.True(doc.SaveAs(file));
             string text = File.ReadAllText(file);
             Assert.Contains(marker, text);
+        }
+
+        // An enhanced metafile as MS-EMF lays it out, 200 x 100 device units: the header, MOVETOEX and
+        // LINETO (a line of 180), RECTANGLE, POLYLINE of three points, EOF.
+        static byte[] SampleEmf()
+        {
+            MemoryStream ms = new MemoryStream();
+            BinaryWriter w = new BinaryWriter(ms);
+            Action<int, int[]> record = (type, values) => { w.Write(type); w.Write(8 + 4 * values.Length); foreach (int v in values) w.Write(v); };
+            record(1, new[] { 0, 0, 200, 100, 0, 0, 5273, 2637, 0x464D4520, 0x10000, 0, 6, 1, 0, 0, 0, 1024, 768, 270, 203 });
+            record(27, new[] { 10, 10 });
+            record(54, new[] { 190, 10 });
+            record(43, new[] { 20, 20, 120, 90 });
+            record(4, new[] { 0, 0, 200, 100, 3, 0, 0, 200, 100, 0, 100 });
+            record(14, new[] { 0, 16, 20 });
+            byte[] bytes = ms.ToArray();
+            BitConverter.GetBytes(bytes.Length).CopyTo(bytes, 48);   // nBytes
+            return bytes;
+        }
+
+        [Fact]
+        public void EmfOpensThroughTheDocumentAsFigures()
+        {
+            string file = Path.Combine(mFolder, "sample.emf");
+            File.WriteAllBytes(file, SampleEmf());
+            vdDocument doc = NewDocument();
+            Assert.True(doc.Open(file));
+            // The default import: a block reference whose block holds a white background and the figures.
+            vdInsert insert = Find<vdInsert>(doc);
+            Assert.NotNull(insert);
+            Assert.Equal(4, insert.Block.Entities.Count);
+            vdEntities figures = insert.Explode();
+            vdLine line = figures.OfType<vdLine>().Single();
+            Assert.Equal(180.0, line.EndPoint.x - line.StartPoint.x, 6);
+            Assert.Equal(line.StartPoint.y, line.EndPoint.y, 6);
+            Box[] boxes = figures.OfType<vdPolyline>().Select(p => p.BoundingBox).OrderBy(b => b.Width).ToArray();
+            Assert.Equal(2, boxes.Length);
+            Assert.Equal(100.0, boxes[0].Width, 6);   // the rectangle
+            Assert.Equal(70.0, boxes[0].Height, 6);
+            Assert.Equal(200.0, boxes[1].Width, 6);   // the polyline
+            Assert.Equal(100.0, boxes[1].Height, 6);
         }
 
         [Fact]

@@ -128,6 +128,7 @@ namespace MiviTro.Render
                         fs.CopyTo(ms);
                         ms.Position = 0;
                         mImage = Image.FromStream(ms);
+                        MiviTro.Professional.vdPrimaries.EMFManager.KeepRecords(mImage, ms);
                     }
                 }
             }
@@ -159,6 +160,7 @@ namespace MiviTro.Render
             try
             {
                 mImage = Image.FromStream(new MemoryStream(bytes));
+                MiviTro.Professional.vdPrimaries.EMFManager.KeepRecords(mImage, new MemoryStream(bytes));
             }
             catch
             {

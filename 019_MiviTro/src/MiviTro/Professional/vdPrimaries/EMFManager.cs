@@ -17,7 +17,8 @@ using MiviTro.Render.GDIDraw;
 using System.IO;
 namespace MiviTro.Professional.vdPrimaries
 {
-    internal class EMFManager
+    // GDI here is EMFManager.GDI (EMFManager.Emf.cs): the DC calls, with their Mono path.
+    internal partial class EMFManager
     {
         internal static EMF2VDF_Results OpenMetafile(Metafile emf, ProgressMeter _progress, Color transparency)
         {
@@ -75,7 +76,7 @@ namespace MiviTro.Professional.vdPrimaries
                     emf2vdf.SeNewEMF(resized);
                 }
                 emf2vdf.hdc = GDI.CreateCompatibleDC(screenDC);
-                gr = Graphics.FromHdc(emf2vdf.hdc);
+                gr = GDI.IsMono ? null : Graphics.FromHdc(emf2vdf.hdc);
                 emf2vdf.correct.ScaleMatrix(screenScale, screenScale, 1.0);
                 emf2vdf.correct.ScaleMatrix(1.0, -1.0, 1.0);
                 emf2vdf.correct.TranslateMatrix(0.0, (double)emf2vdf.MetaHeader_Bounds.Height, 0.0);
@@ -95,13 +96,13 @@ namespace MiviTro.Professional.vdPrimaries
                         background.HatchProperties = new vdHatchProperties(VdConstFill.VdFillModeSolid);
                         emf2vdf.results.entities.AddItem(background);
                     }
-                    gr.EnumerateMetafile(emf2vdf.Emf, bounds, emf2vdf.MetaHeader_Bounds, GraphicsUnit.Pixel, new Graphics.EnumerateMetafileProc(emf2vdf.Parse), IntPtr.Zero);
+                    EnumerateRecords(gr, emf2vdf, bounds);
                 }
                 catch (Exception)
                 {
                     emf2vdf.results.error_code = -2;
                 }
-                gr.Dispose();
+                if (gr != null) gr.Dispose();
                 emf2vdf.progress.stop();
                 GDI.DeleteDC(emf2vdf.hdc);
             }
@@ -908,7 +909,7 @@ namespace MiviTro.Professional.vdPrimaries
             internal void AddFigure(vdFigure fig, EmfPlusRecordType recordType, int cpos)
             {
                 var m2 = new Matrix();
-                GDI.XFORM epo;
+                View epo;
                 bool haveWorldTransform = GDI.GetWorldTransform(hdc, out epo);
                 if (haveWorldTransform)
                 {
@@ -956,7 +957,7 @@ namespace MiviTro.Professional.vdPrimaries
                     pJ = new byte[dataSize];
                     Marshal.Copy(data, pJ, 0, dataSize);
                 }
-                this.Emf.PlayRecord(recordType, flags, dataSize, pJ);
+                if (!GDI.IsMono) this.Emf.PlayRecord(recordType, flags, dataSize, pJ);
 
                 if (hdc == IntPtr.Zero && !header.IsEmpty) return true;
 
@@ -1119,7 +1120,7 @@ namespace MiviTro.Professional.vdPrimaries
                             gPoint center = new gPoint(ellipse.Center);
                             gPoint start = new gPoint(Xstart, Ystart, 0);
                             gPoint end = new gPoint(Xend, Yend, 0);
-                            if (GDI.GetArcDirection(hdc) == GDI.ARCDIRECTION.AD_CLOCKWISE)
+                            if (GDI.GetArcDirection(hdc) == MiviTro.Render.GDIDraw.GDI.ARCDIRECTION.AD_CLOCKWISE)
                             {
                                 ellipse.StartAngle = center.GetAngle(start);
                                 ellipse.EndAngle = center.GetAngle(end);
