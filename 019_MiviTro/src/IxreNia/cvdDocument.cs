@@ -2067,7 +2067,7 @@ namespace IxreNia
                 // stops repeated runs from re-exploding their own output.
                 if (plin.VertexList.Count == 4 || plin.VertexList.Count == 3)
                 {
-                    if (plin.SPlineFlag == VdConstSplineFlag.SFlagNONE && plin.Thickness == 0.0)
+                    if (plin.SPlineFlag == VdConstSplineFlag.SFlagSTANDARD && plin.Thickness == 0.0)
                         return;
                 }
                 AddTo = true;

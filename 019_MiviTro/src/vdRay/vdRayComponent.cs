@@ -932,7 +932,7 @@ namespace vdRay
             }
 
             // Normalizes to exactly one trailing separator before building file paths.
-            outputFolder = outputFolder.TrimEnd(Path.DirectorySeparatorChar) + @"\";
+            outputFolder = outputFolder.TrimEnd(Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar;
             Planes planes = new Planes();
             filename = outputFolder + Path.GetFileName(filename);
             List<String> createdFiles = new List<string>();

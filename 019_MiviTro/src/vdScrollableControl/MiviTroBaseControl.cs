@@ -15,7 +15,7 @@ using MiviTro.Render;
 
 namespace MiviTro.Professional.Control
 {
-    public class MiviTroBaseControl : UserControl
+    public partial class MiviTroBaseControl : UserControl
     {
         readonly MiviTro.Professional.Components.vdDocumentComponent mComponent;
         vdDocument mDocument;
@@ -27,6 +27,7 @@ namespace MiviTro.Professional.Control
             mComponent = new MiviTro.Professional.Components.vdDocumentComponent();
             mDocument = mComponent.Document;
             HookDocument(mDocument);
+            HookLayerEvents(mDocument);
         }
 
         #region Events of the control

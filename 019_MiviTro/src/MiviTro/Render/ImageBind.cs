@@ -47,7 +47,7 @@ namespace MiviTro.Render
     /// drawn with GDI+ and saved or read back as bytes.
     /// </summary>
     [ComVisible(false)]
-    public class ImageBind : BaseObject, IImageBind
+    public partial class ImageBind : BaseObject, IImageBind
     {
         public const string classname = "ImageBind";
         public enum ImageInterpolationMode

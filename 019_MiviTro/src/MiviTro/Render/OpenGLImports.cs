@@ -18,17 +18,17 @@ namespace MiviTro.Render.OpenGL
 
         #region Enums
         public enum ErrorCode : uint { NoError = 0, InvalidEnum = 0x0500, InvalidValue = 0x0501, InvalidOperation = 0x0502, OutOfMemory = 0x0505 }
-        public enum GLCap : uint { GL_LIGHTING = 0x0B50, GL_COLOR_MATERIAL = 0x0B57, GL_TEXTURE_2D = 0x0DE1, GL_DEPTH_TEST = 0x0B71, GL_BLEND = 0x0BE2 }
+        public enum GLCap : int { GL_LIGHTING = 0x0B50, GL_COLOR_MATERIAL = 0x0B57, GL_TEXTURE_2D = 0x0DE1, GL_DEPTH_TEST = 0x0B71, GL_BLEND = 0x0BE2, GL_TEXTURE_1D = 0x0DE0, GL_CULL_FACE = 0x0B44, GL_FOG = 0x0B60, GL_NORMALIZE = 0x0BA1, GL_ALPHA_TEST = 0x0BC0, GL_DITHER = 0x0BD0, GL_INDEX_LOGIC_OP = 0x0BF1, GL_STENCIL_TEST = 0x0B90, GL_POLYGON_SMOOTH = 0x0B41, GL_AUTO_NORMAL = 0x0D80, GL_POLYGON_OFFSET_FILL = 0x8037, GL_CLIP_PLANE0 = 0x3000, GL_LIGHT0 = 0x4000 }
         public enum Arrays : uint { GL_VERTEX_ARRAY = 0x8074, GL_NORMAL_ARRAY = 0x8075, GL_COLOR_ARRAY = 0x8076, GL_TEXTURE_COORD_ARRAY = 0x8078, GL_EDGE_FLAG_ARRAY = 0x8079 }
         public enum Primitives : uint { GL_POINTS = 0x0000, GL_LINES = 0x0001, GL_LINE_STRIP = 0x0003, GL_TRIANGLES = 0x0004, GL_TRIANGLE_STRIP = 0x0005, GL_QUADS = 0x0007, GL_POLYGON = 0x0009 }
-        public enum PixelType : uint { GL_FLOAT = 0x1406, GL_DOUBLE = 0x140A }
+        public enum PixelType : uint { GL_UNSIGNED_BYTE = 0x1401, GL_FLOAT = 0x1406, GL_DOUBLE = 0x140A }
         public enum TexCoordPointerType : uint { GL_FLOAT = 0x1406, GL_DOUBLE = 0x140A }
         public enum MatrixMode : uint { GL_MODELVIEW = 0x1700, GL_PROJECTION = 0x1701, GL_TEXTURE = 0x1702 }
         public enum FaceMode : uint { GL_FRONT = 0x0404, GL_BACK = 0x0405, GL_FRONT_AND_BACK = 0x0408 }
         public enum PolygonMode : uint { GL_POINT = 0x1B00, GL_LINE = 0x1B01, GL_FILL = 0x1B02 }
         public enum MaterialParameter : uint { GL_AMBIENT = 0x1200, GL_DIFFUSE = 0x1201, GL_SPECULAR = 0x1202, GL_AMBIENT_AND_DIFFUSE = 0x1602 }
         public enum TargetTexture : uint { GL_TEXTURE_2D = 0x0DE1 }
-        public enum ComparisonFunction : uint { GL_NEVER = 0x0200, GL_LESS = 0x0201, GL_EQUAL = 0x0202, GL_ALWAYS = 0x0207 }
+        public enum ComparisonFunction : uint { GL_NEVER = 0x0200, GL_LESS = 0x0201, GL_EQUAL = 0x0202, GL_LEQUAL = 0x0203, GL_ALWAYS = 0x0207 }
         [Flags]
         public enum AttribMask : uint { GL_CURRENT_BIT = 0x00000001, GL_LIGHTING_BIT = 0x00000040, GL_ENABLE_BIT = 0x00002000, GL_ALL_ATTRIB_BITS = 0x000FFFFF }
         public enum glXChooseVisualEnum : int { GLX_NONE = 0, GLX_RGBA = 4, GLX_DOUBLEBUFFER = 5, GLX_DEPTH_SIZE = 12 }
@@ -55,7 +55,7 @@ namespace MiviTro.Render.OpenGL
         [DllImport(GL)] public static extern void glColor3d(double r, double g, double b);
         [DllImport(GL)] public static extern void glColor4d(double r, double g, double b, double a);
         [DllImport(GL)] public static extern void glColor4ubv(byte[] v);
-        [DllImport(GL)] public static extern void glColorMask(byte r, byte g, byte b, byte a);
+        [DllImport(GL)] public static extern void glColorMask(GLboolean r, GLboolean g, GLboolean b, GLboolean a);
         [DllImport(GL)] public static extern void glLineWidth(float width);
         [DllImport(GL)] public static extern void glPointSize(float size);
         [DllImport(GL)] public static extern void glPolygonMode(FaceMode face, PolygonMode mode);
@@ -159,6 +159,7 @@ namespace MiviTro.Render.OpenGL
 
             /// <summary>The pixel format number windows are created with.</summary>
             public static uint DefaultWindowPixelFormat = 0;
+            public static uint DefaultBitmapPixelFormat = 0;
             /// <summary>Take the first format the driver lists instead of the default one.</summary>
             public static bool UseDriverBestPixelFormat = false;
             /// <summary>The order ChoosePixelFormat tries the formats in.</summary>

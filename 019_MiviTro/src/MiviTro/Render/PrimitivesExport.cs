@@ -12,7 +12,7 @@ namespace RenderFormats
     /// A render that collects the faces the figures draw as world-coordinate triangles, grouped
     /// by pen, for the exports that need the surfaces of the drawing (STL, ray tracing).
     /// </summary>
-    public class PrimitiveRender3d : vdRender
+    public partial class PrimitiveRender3d : vdRender
     {
         #region Nested types
         /// <summary>What the collecting keeps.</summary>
@@ -25,7 +25,7 @@ namespace RenderFormats
             DrawAll = DrawLines | DrawStrings,
         }
         /// <summary>The colour and material of a group of primitives.</summary>
-        public class PENSTYLE
+        public partial class PENSTYLE
         {
             static int mNextId;
             /// <summary>A number that tells the pens apart (material names).</summary>
@@ -41,12 +41,13 @@ namespace RenderFormats
                 p.red = pen.color.R; p.green = pen.color.G; p.blue = pen.color.B; p.alpha = pen.AlphaBlending;
                 p.MaterialImage = pen.MaterialBind;
                 p.IsImageRepeated = pen.IsImageRepeated;
+                p.MaterialExtra = pen.Extra;
                 return p;
             }
             public override bool Equals(object obj)
             {
                 PENSTYLE o = obj as PENSTYLE;
-                return o != null && o.red == red && o.green == green && o.blue == blue && o.alpha == alpha && ReferenceEquals(o.MaterialImage, MaterialImage) && o.IsImageRepeated == IsImageRepeated;
+                return o != null && o.red == red && o.green == green && o.blue == blue && o.alpha == alpha && ReferenceEquals(o.MaterialImage, MaterialImage) && o.IsImageRepeated == IsImageRepeated && o.MaterialExtra.Equals(MaterialExtra);
             }
             public override int GetHashCode() { return (red << 24) ^ (green << 16) ^ (blue << 8) ^ alpha; }
         }
@@ -63,12 +64,12 @@ namespace RenderFormats
             GL_TRIANGLES = 4,
         }
         /// <summary>A triangle in world coordinates with its normal.</summary>
-        public class TRIANGLE : Primitive
+        public partial class TRIANGLE : Primitive
         {
             public gPoint p1, p2, p3;
             public Vector normal;
             /// <summary>The texture coordinates of the corners, or null without a material.</summary>
-            public gPoint tp1, tp2, tp3;
+            public pt2d tp1, tp2, tp3;
             /// <summary>Hidden edges: bit 1 the first, 2 the second, 4 the third.</summary>
             public int visibility;
             public int Id;
@@ -103,7 +104,7 @@ namespace RenderFormats
             }
         }
         /// <summary>A polyface kept whole: its vertexes, its face list (five integers a face) and face normals.</summary>
-        public class MESH : Primitive
+        public partial class MESH : Primitive
         {
             public gPoints VertexList = new gPoints();
             public Int32Array FaceList = new Int32Array();
@@ -125,11 +126,11 @@ namespace RenderFormats
             public List<Primitive> items = new List<Primitive>();
         }
         /// <summary>The collected drawing.</summary>
-        public class PrimitivesRender
+        public partial class PrimitivesRender
         {
             public List<PenStylePrimitiveObjects> items = new List<PenStylePrimitiveObjects>();
             public List<SECTION> sectionclips = new List<SECTION>();
-            public List<IRenderingLight> lights = new List<IRenderingLight>();
+            public List<LIGHT> lights = new List<LIGHT>();
             public Box extents = new Box();
             internal PenStylePrimitiveObjects GroupOf(PENSTYLE pen)
             {
@@ -179,8 +180,9 @@ namespace RenderFormats
         void AddLine(gPoints points)
         {
             if ((mFlags & DrawFlags.DrawLines) == 0 || points == null || points.Count < 2) return;
-            Primitive p = new Primitive();
+            POLYLINE p = new POLYLINE();
             p.type = OpenGLPrimitive.GL_LINE_STRIP;
+            p.radius = PixelSize / 2.0;
             foreach (gPoint pt in points) p.points.Add(ToWorld(pt));
             mPrimitives.GroupOf(PENSTYLE.CrearePen(PenStyle)).items.Add(p);
         }
@@ -236,7 +238,7 @@ namespace RenderFormats
         }
         public override void DrawLight(object sender, IRenderingLight light)
         {
-            if (light != null && !mPrimitives.lights.Contains(light)) mPrimitives.lights.Add(light);
+            if (light != null && !mPrimitives.lights.Exists(l => ReferenceEquals(l.Light, light))) mPrimitives.lights.Add(new LIGHT(light));
         }
     }
 }
@@ -253,7 +255,7 @@ namespace MiviTro.Render
     using Matrix = MiviTro.Geometry.Matrix;
 
     /// <summary>Collects the surfaces of a document as triangles (see PrimitiveRender3d).</summary>
-    public static class PrimitivesExport
+    public static partial class PrimitivesExport
     {
         /// <summary>A triangle of the export in world coordinates.</summary>
         public class TRIANGLE_EX
@@ -263,7 +265,7 @@ namespace MiviTro.Render
             public PrimitiveRender3d.PENSTYLE penstyle;
         }
         /// <summary>The collected primitives and the view they are seen from.</summary>
-        public class RenderProperties
+        public partial class RenderProperties
         {
             public PrimitiveRender3d.PrimitivesRender Primitives;
             public bool IsPerspective;
@@ -285,7 +287,7 @@ namespace MiviTro.Render
                 if (cameraPosition != null) CameraPosition = cameraPosition;
                 if (targetPosition != null) TargetPosition = targetPosition;
             }
-            public int NumPrimitives { get { return Primitives == null ? 0 : Primitives.NumPrimitives; } }
+            public int NumPrimitives() { return Primitives == null ? 0 : Primitives.NumPrimitives; }
             /// <summary>Every triangle collected, with its pen.</summary>
             public vdArray<TRIANGLE_EX> GetAllTriangles(ProgressMeter meter)
             {
@@ -310,7 +312,8 @@ namespace MiviTro.Render
             render.MatchProperties(model);
             render.RenderMode = vdRender.Mode.Shade;
             render.GlobalProperties = document.GlobalRenderProperties;
-            render.Palette = model.Palette;
+            render.Palette = model.Palette ?? document.Palette.AsSystemPalette();
+            render.Primitives.palette = render.Palette;
             render.StartDraw(true);
             if (render.Started)
             {

@@ -14,7 +14,7 @@ namespace MiviTro.Serialize
     /// types that are created when it is read, finds files and assemblies beside the engine and
     /// holds the shared helpers of the serialization (number format, string conversion).
     /// </summary>
-    public class Activator : IVDSerialise
+    public partial class Activator : IVDSerialise
     {
         #region Static helpers
 
@@ -111,6 +111,7 @@ namespace MiviTro.Serialize
         /// <summary>The "Resources" folder beside the engine, ending with a separator.</summary>
         public static string GetResourcesDirectory()
         {
+            if (mResourcesDirectory != null) return mResourcesDirectory;
             return GetAssemplyPath() + "Resources" + Path.DirectorySeparatorChar;
         }
 

@@ -14,13 +14,14 @@ namespace MiviTro.Serialize
     /// </summary>
     public partial class GlobalizedDictionary
     {
-        static readonly GlobalizedDictionary mDictionary = new GlobalizedDictionary();
+        static GlobalizedDictionary mDictionary = new GlobalizedDictionary();
         readonly Dictionary<string, string> mTexts = new Dictionary<string, string>(StringComparer.Ordinal);
 
         /// <summary>The dictionary in use.</summary>
         public static GlobalizedDictionary Dictionary
         {
             get { return mDictionary; }
+            set { if (value != null) mDictionary = value; }
         }
 
         /// <summary>The text for the key (the key itself when it has no translation).</summary>

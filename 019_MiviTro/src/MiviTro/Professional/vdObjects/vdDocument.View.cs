@@ -29,7 +29,7 @@ namespace MiviTro.Professional.vdObjects
         }
 
         /// <summary>While the top entry is true, modify events are not raised.</summary>
-        internal Stack<bool> FreezeModifyEvents
+        public Stack<bool> FreezeModifyEvents
         {
             get { return mFreezeModifyEvents; }
         }

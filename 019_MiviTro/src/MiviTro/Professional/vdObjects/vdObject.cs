@@ -12,7 +12,7 @@ namespace MiviTro.Professional.vdObjects
     [ComVisible(true)]
     [ClassInterface(ClassInterfaceType.None)]
     [ComDefaultInterface(typeof(IvdObject))]
-    public abstract class vdObject : vdBaseObject, IvdObject, IVDHandle
+    public abstract partial class vdObject : vdBaseObject, IvdObject, IVDHandle
     {
         vdHandle mHandle = new vdHandle();
 
