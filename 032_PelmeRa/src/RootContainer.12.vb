@@ -60,7 +60,7 @@ Partial Public Class RootContainer
                     If _frame._show_frame Then
                         _ins_frame.visibility = vdFigure.VisibilityEnum.Visible
                     Else
-                        _ins_frame.visibility = vdFigure.VisibilityEnum.Hide
+                        _ins_frame.visibility = vdFigure.VisibilityEnum.Invisible
                     End If
                 End If
             Next
@@ -87,7 +87,7 @@ Partial Public Class RootContainer
             If pako._show_frame Then
                 pako._frame_figure.visibility = vdFigure.VisibilityEnum.Visible
             Else
-                pako._frame_figure.visibility = vdFigure.VisibilityEnum.Hide
+                pako._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
             End If
             _doc.Redraw(True)
         End If
@@ -120,7 +120,7 @@ Partial Public Class RootContainer
                             _ins_frame.InsertionPoint = _gpoint
                             _ins_frame.Update()
                         Else
-                            pako._frame_figure.visibility = vdFigure.VisibilityEnum.Hide
+                            pako._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
                         End If
                         ' No redraw happens while the main form is opening a file or when the
                         ' caller has asked to skip redraws after a page change.
@@ -256,7 +256,7 @@ Partial Public Class RootContainer
             For Each frmitem As Frame In _layers_frames_dictionary.Values
                 If Not frmitem Is Nothing Then
                     If Not frmitem._LayerName = _layer.Name Then
-                        frmitem._frame_figure.visibility = vdFigure.VisibilityEnum.Hide
+                        frmitem._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
                     Else
                         If frmitem._frame_figure.Document Is Nothing OrElse frmitem._frame_figure.Document Is Nothing Then
                             ' A frame figure that lost its document is registered to _doc and
@@ -266,13 +266,13 @@ Partial Public Class RootContainer
                             If frmitem._show_frame Then
                                 frmitem._frame_figure.visibility = vdFigure.VisibilityEnum.Visible
                             Else
-                                frmitem._frame_figure.visibility = vdFigure.VisibilityEnum.Hide
+                                frmitem._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
                             End If
                         Else
                             If frmitem._show_frame Then
                                 frmitem._frame_figure.visibility = vdFigure.VisibilityEnum.Visible
                             Else
-                                frmitem._frame_figure.visibility = vdFigure.VisibilityEnum.Hide
+                                frmitem._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
                             End If
                         End If
                     End If

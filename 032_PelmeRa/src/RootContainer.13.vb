@@ -384,13 +384,13 @@ SKIP_TRANSFER:
         End If
         Return True
     End Function
-    Public Sub _needs_undo_redo_handler() Implements ElectricalOMCommon.Undo.IUndoRedo._needs_undo_redo_handler
+    Public Sub _needs_undo_redo_handler()
 
     End Sub
-    Public Sub _needs_stop_undo_redo_handler() Implements ElectricalOMCommon.Undo.IUndoRedo._needs_stop_undo_redo_handler
+    Public Sub _needs_stop_undo_redo_handler()
 
     End Sub
-    Public Sub _reset_containers() Implements ElectricalOMCommon.Undo.IUndoHistoryOwner._reset_containers
+    Public Sub _reset_containers()
         _copy_for_undo()
         ' The coordinate collections are snapshotted for undo before being replaced with an empty
         ' dictionary.

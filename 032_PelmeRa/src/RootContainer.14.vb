@@ -37,8 +37,8 @@ Partial Public Class RootContainer
         ' Only CustomFigure references with a non-null User_Figures are touched; other figures on
         ' the layer are left as they are.
         For Each object_ref As vdPrimary In l.GetReferenceObjects()
-            If TypeOf object_ref Is CustomFigure Then
-                Dim custom_figure As CustomFigure = object_ref
+            If TypeOf object_ref Is VDFTypes.CustomFigure Then
+                Dim custom_figure As VDFTypes.CustomFigure = object_ref
                 If custom_figure.User_Figures IsNot Nothing Then
                     custom_figure.SetUser_FiguresLayer()
                 End If

@@ -312,7 +312,7 @@ Partial Public Class RootContainer
                 End If
             End With
 
-            For Each figholder As CustomFigure In _user_figure_holders()
+            For Each figholder As VDFTypes.CustomFigure In _user_figure_holders()
                 If figholder.Layer Is _layer AndAlso figholder._user_group IsNot Nothing Then
                     Dim _do_update As Boolean = False
                     For Each fig As vdFigure In figholder._user_group

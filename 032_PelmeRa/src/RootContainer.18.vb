@@ -182,7 +182,7 @@ Partial Public Class RootContainer
     End If
 
     Dim _supp As supply = _schematics_control._main.CreateSupplyNode(CType(_switchboard.TreeNode, DistributionBoard).type)
-    Functions._apply_unique_id(_supp)
+    ElectricalOMCommon.Functions._apply_unique_id(_supp)
 
     ' Bottom is used when the orientation is not Top, Right or Left.
     Dim _3_corners As Layouts.Algo.Relative = Layouts.Algo._bottom
@@ -215,7 +215,7 @@ Partial Public Class RootContainer
     Dim sowema = DisableRedraw()
     TreeView.SkipTreeSelectEvent = True
     Dim _supp As supply = _schematics_control._main.CreateSupplyNode(CType(parent_switchboad.TreeNode, DistributionBoard).type)
-    Functions._apply_unique_id(_supp)
+    ElectricalOMCommon.Functions._apply_unique_id(_supp)
 
     Dim _3_corners As Layouts.Algo.Relative = Layouts.Algo._bottom
     If parent_switchboad.LayoutOrientation Is GetType(Layouts.Algo.Top) Then

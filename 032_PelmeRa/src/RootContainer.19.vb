@@ -263,7 +263,7 @@ Partial Public Class RootContainer
                             _mouseY = _doc.CursorPos(location).y
                         End If
                         If location.X > 0 Then
-                            If CType(cir, CustomFigure)._BoxDB.PointInBox(_doc.CursorPos(location)) Then
+                            If CType(cir, VDFTypes.CustomFigure)._BoxDB.PointInBox(_doc.CursorPos(location)) Then
                                 Click_Hndler_From_Circuit(cir.ref, _click, New Object() {PelmeRa.Primitives.GripSelection.Element}, False)
                             Else
                                 cir = Nothing

@@ -342,12 +342,12 @@ Partial Public Class RootContainer
                         Else
                             ' Conductor redraw events are suppressed only around MakeClosed
                             ' and the coupler regrowth, then turned back on.
-                            Functions.SkipRaiseDrawConductor = True
+                            ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
                             _switch_board.MakeClosed(CUInt(_index), False, False)
                             If _switch_board.IsCoupled Then
                                 _regrow_all_couplers(_switch_board)
                             End If
-                            Functions.SkipRaiseDrawConductor = False
+                            ElectricalOMCommon.Functions.SkipRaiseDrawConductor = False
                         End If
                     End If
                 ElseIf _swc._previous_supply Then

@@ -773,8 +773,8 @@ _change_symbol_assigned:
                     _group.HasFlag(GripSelection.DistributionCircuit) Then
 
                 For Each _node As ElectricalOMCommon.Tree.TreeNode In _selection.TreeNode.Nodes
-                    If TypeOf _node Is spare AndAlso
-                        DirectCast(_node, spare)._auto_node Then
+                    If TypeOf _node Is ElectricalOMCommon.spare AndAlso
+                        DirectCast(_node, ElectricalOMCommon.spare)._auto_node Then
                         _fun.Add(New Object() {"Activate all inactive ways", True})
                         Exit For
                     End If

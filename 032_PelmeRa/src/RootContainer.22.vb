@@ -132,7 +132,7 @@ Partial Public Class RootContainer
         For Each pos_info As Groups.PositionInformation In _g._position_information(False)
             If pos_info._circuit IsNot Nothing Then
                 ' Circuits that still count as not shown in normal mode stay invisible.
-                If Not Functions._circuit_not_shown(pos_info._circuit, False) Then
+                If Not PelmeRa.Elements.Functions._circuit_not_shown(pos_info._circuit, False) Then
                     pos_info._circuit._make_visible()
                 End If
             End If
@@ -154,7 +154,7 @@ Partial Public Class RootContainer
         If _g.CompactedMode Then
             For Each pos_info As Groups.PositionInformation In _g._position_information(False)
                 If pos_info._circuit IsNot Nothing Then
-                    If Functions._circuit_not_shown(pos_info._circuit, True) Then
+                    If PelmeRa.Elements.Functions._circuit_not_shown(pos_info._circuit, True) Then
                         pos_info._circuit._make_invisible()
                     End If
                 End If
@@ -174,7 +174,7 @@ Partial Public Class RootContainer
 
         For Each pos_info As Groups.PositionInformation In _g._position_information(False)
             If pos_info._circuit IsNot Nothing Then
-                If Functions._circuit_not_shown(pos_info._circuit, True) Then
+                If PelmeRa.Elements.Functions._circuit_not_shown(pos_info._circuit, True) Then
                     pos_info._circuit._make_invisible()
                 End If
             End If
@@ -234,7 +234,7 @@ Partial Public Class RootContainer
 
         For Each pos_info As Groups.PositionInformation In _g._position_information(False)
             If pos_info._circuit IsNot Nothing Then
-                If Not Functions._circuit_not_shown(pos_info._circuit, False) Then
+                If Not PelmeRa.Elements.Functions._circuit_not_shown(pos_info._circuit, False) Then
                     ' Nested groups keep their own final circuits hidden instead of showing
                     ' everything beneath them.
                     If TypeOf pos_info._circuit Is Primitives.GroupOM Then
@@ -397,7 +397,7 @@ Partial Public Class RootContainer
         _circuit._forced_display = True
 
         ' The circuit is made visible only if it counts as shown under the board's current mode.
-        If Not Functions._circuit_not_shown(_circuit, _group.CompactedMode) Then
+        If Not PelmeRa.Elements.Functions._circuit_not_shown(_circuit, _group.CompactedMode) Then
             _circuit._make_visible() 'IC Re:431
         End If
 
@@ -437,7 +437,7 @@ Partial Public Class RootContainer
 
                 _circuit._forced_display = True
 
-                If Not Functions._circuit_not_shown(_circuit, _group.CompactedMode) Then
+                If Not PelmeRa.Elements.Functions._circuit_not_shown(_circuit, _group.CompactedMode) Then
                     _circuit._make_visible() 'IC Re:431
                 End If
 

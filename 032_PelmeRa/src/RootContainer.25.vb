@@ -34,8 +34,8 @@ Partial Public Class RootContainer
         Functions.SkipRaiseDrawConductor = True
 
         For Each tn1 As TreeNode In c.TreeNode.Nodes
-            If TypeOf tn1 Is spare Then
-                Dim bl1 As spare = tn1
+            If TypeOf tn1 Is ElectricalOMCommon.spare Then
+                Dim bl1 As ElectricalOMCommon.spare = tn1
                 If bl1.OccupiedBySwitchboard Then
                     If bl1._auto_node Then
 

@@ -198,7 +198,7 @@ Partial Public Class RootContainer
     ' Bool variable to see if the selection of the board that will be replaced is in manual mode.
     <NonSerialized()> Public _selection_is_manual_mode As Boolean
     ' Mouse location where a right/left (down and up*) click occurred last.
-    <NonSerialized()> Private _most_recent_location As Point
+    <NonSerialized()> Private _most_recent_location As System.Drawing.Point
     ' This variable will indicate if the drawn section will completely replace the old object or should it be placed after the switch designating a new supply.
     <NonSerialized()> Public _circuit_replacement As Boolean
     ' Previous lowere left point and origin of the BOARD or bus that is being laid out.
@@ -307,7 +307,7 @@ Partial Public Class RootContainer
     Private Shared _drawn_while_noting As New HashSet(Of CircuitOM)
     <NonSerialized()> Private _mouseX As Integer
     <NonSerialized()> Private _mouseY As Integer
-    <NonSerialized()> Private _old_cursor As Point
+    <NonSerialized()> Private _old_cursor As System.Drawing.Point
 #Region "Polyline attached to mouse"
     <NonSerialized()> Public _ActivePolyline As vdPolyline
     <NonSerialized()> Public _ActivePolylineShape As VDFTypes.PolyLine

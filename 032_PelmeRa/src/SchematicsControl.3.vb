@@ -78,8 +78,8 @@ Partial Public Class SchematicsControl
             ' matrix, so the red highlight lands where the figure is placed. The stored group
             ' figures are left unchanged. Figures with a NaN bounding box are skipped.
             If (Root._selection_base_shape Is sender) = True AndAlso _
-                TypeOf sender Is CustomFigure AndAlso DrawingMode = False Then
-                Dim oCusFig As CustomFigure = CType(sender, CustomFigure)
+                TypeOf sender Is VDFTypes.CustomFigure AndAlso DrawingMode = False Then
+                Dim oCusFig As VDFTypes.CustomFigure = CType(sender, VDFTypes.CustomFigure)
                 If oCusFig._user_group Is Nothing = False Then
                     For Each vfig As MiviTro.Professional.vdPrimaries.vdFigure In oCusFig._user_group
                         If vfig.BoundingBox.IsNaN = False Then
@@ -254,8 +254,8 @@ Partial Public Class SchematicsControl
                     End If
                     ' No override matched, so CheckDrawBox is called with True and decides
                     ' cancel itself.
-                    Dim fig1 As CustomFigure = CType(sender, CustomFigure)
-                    CheckDrawBox(CType(sender, CustomFigure), render, cancel, True)
+                    Dim fig1 As VDFTypes.CustomFigure = CType(sender, VDFTypes.CustomFigure)
+                    CheckDrawBox(CType(sender, VDFTypes.CustomFigure), render, cancel, True)
                 ElseIf ColoringMethod = EnumColoringMethod.EquipmentTag AndAlso coloringValiade = False AndAlso Not treeobj Is Nothing AndAlso TypeOf treeobj.TreeNode Is ElectricalOMCommon.supply AndAlso _
                     Not CType(treeobj.TreeNode, ElectricalOMCommon.supply)._EqTag Is Nothing AndAlso CType(treeobj.TreeNode, ElectricalOMCommon.supply)._EqTag.Length > 0 Then
                     Dim drawColor As System.Drawing.Color = Color.FromArgb(CType(treeobj.TreeNode, ElectricalOMCommon.supply)._EqTagColor)
@@ -270,11 +270,11 @@ Partial Public Class SchematicsControl
                     cancel = True
                     Exit Sub
                 Else
-                    Dim fig As CustomFigure = CType(sender, CustomFigure)
-                    CheckDrawBox(CType(sender, CustomFigure), render, cancel, True)
+                    Dim fig As VDFTypes.CustomFigure = CType(sender, VDFTypes.CustomFigure)
+                    CheckDrawBox(CType(sender, VDFTypes.CustomFigure), render, cancel, True)
                 End If
-            ElseIf TypeOf sender Is CustomFigure Then
-                Dim fig1 As CustomFigure = sender
+            ElseIf TypeOf sender Is VDFTypes.CustomFigure Then
+                Dim fig1 As VDFTypes.CustomFigure = sender
                 ' A custom figure with a stored pen alpha below 255 is drawn translucent with
                 ' that alpha. Its stored colour replaces the pen unless it is foreground or
                 ' by-layer.
@@ -298,7 +298,7 @@ Partial Public Class SchematicsControl
                     cancel = True
                     Exit Sub
                 End If
-                CheckDrawBox(CType(sender, CustomFigure), render, cancel, True)
+                CheckDrawBox(CType(sender, VDFTypes.CustomFigure), render, cancel, True)
             ElseIf TypeOf sender Is PolyLine Then
                 Dim railsender As PolyLine = sender
                 If railsender.ref Is Nothing = False AndAlso railsender.ref.Circuit.Treenode Is Nothing = False Then

@@ -198,7 +198,7 @@ Partial Public Class SchematicsControl
         For Each n As Tree.TreeNode In t.Nodes
 
             ' Continue For also skips the recursion, so nothing under a spare is collected.
-            If TypeOf n Is spare Then
+            If TypeOf n Is ElectricalOMCommon.spare Then
                 'no spares here
                 Continue For
             End If
@@ -332,18 +332,18 @@ Partial Public Class SchematicsControl
                     ' Every visible figure outside the page's layers and layer "0" is hidden,
                     ' and its prior visibility is recorded so ViewportRestorePage can put back
                     ' exactly what was changed.
-                    If fig Is Nothing OrElse fig.Deleted OrElse fig.Layer Is Nothing OrElse post.Contains(fig.Layer) OrElse fig.Layer.Name = "0" OrElse fig.visibility = vdFigure.VisibilityEnum.vdFigInvisible Then Continue For
+                    If fig Is Nothing OrElse fig.Deleted OrElse fig.Layer Is Nothing OrElse post.Contains(fig.Layer) OrElse fig.Layer.Name = "0" OrElse fig.visibility = vdFigure.VisibilityEnum.Invisible Then Continue For
                     state.Visibility.Add(New KeyValuePair(Of vdFigure, vdFigure.VisibilityEnum)(fig, fig.visibility))
-                    fig.visibility = vdFigure.VisibilityEnum.vdFigInvisible
+                    fig.visibility = vdFigure.VisibilityEnum.Invisible
                 Next
                 Try
                     Dim fr As Frame = Nothing
                     If Root._layers_frames_dictionary.ContainsKey(page) Then fr = Root._layers_frames_dictionary(page)
                     ' The page frame is forced visible only when it is set to be shown but is
                     ' currently not visible, and its old state is recorded for restore.
-                    If fr IsNot Nothing AndAlso fr._frame_figure IsNot Nothing AndAlso fr._show_frame AndAlso fr._frame_figure.visibility <> vdFigure.VisibilityEnum.vdFigVisible Then
+                    If fr IsNot Nothing AndAlso fr._frame_figure IsNot Nothing AndAlso fr._show_frame AndAlso fr._frame_figure.visibility <> vdFigure.VisibilityEnum.Visible Then
                         state.Visibility.Add(New KeyValuePair(Of vdFigure, vdFigure.VisibilityEnum)(fr._frame_figure, fr._frame_figure.visibility))
-                        fr._frame_figure.visibility = vdFigure.VisibilityEnum.vdFigVisible
+                        fr._frame_figure.visibility = vdFigure.VisibilityEnum.Visible
                     End If
                 Catch ex As Exception
                 End Try

@@ -380,7 +380,7 @@ Partial Public Class SchematicsControl
         ' 3 gives 0.3.
         Dim tol As Double = _tol / System.Math.Min(System.Math.Abs(_insert.Xscale), System.Math.Abs(_insert.Yscale))
         For Each f As vdFigure In block.Entities
-            If f IsNot Nothing AndAlso Not f.Deleted AndAlso f.visibility <> vdFigure.VisibilityEnum.OFF AndAlso _title_figure_hit(f, localPoint, tol) Then
+            If f IsNot Nothing AndAlso Not f.Deleted AndAlso f.visibility <> vdFigure.VisibilityEnum.Invisible AndAlso _title_figure_hit(f, localPoint, tol) Then
                 Return True
             End If
         Next
@@ -544,7 +544,7 @@ Partial Public Class SchematicsControl
     ''' excluded, or Nothing.</summary>
     Public Shared Function SequenceSymbolBox(device As BaseShape) As Box
         ' Only figures whose visibility is exactly ON count.
-        If device Is Nothing OrElse device.Deleted OrElse DirectCast(device, vdFigure).visibility <> vdFigure.VisibilityEnum.ON Then Return Nothing
+        If device Is Nothing OrElse device.Deleted OrElse DirectCast(device, vdFigure).visibility <> vdFigure.VisibilityEnum.Visible Then Return Nothing
         Try
             Dim entities As vdEntities = device.ExplodeInternal()
             If entities Is Nothing Then Return Nothing

@@ -59,7 +59,7 @@ Partial Public Class RootContainer
 
     ' ── label menu helpers ────────────────────────────────────────────────────
 
-    Private Function _label_pick_at(_figures As vdArray(Of vdPrimaries.vdFigure),
+    Private Function _label_pick_at(_figures As vdArray(Of MiviTro.Professional.vdPrimaries.vdFigure),
                                     _point As gPoint) As LabelMenuPick
         If _figures Is Nothing OrElse _point Is Nothing Then Return Nothing
         For Each f In _figures
@@ -112,7 +112,7 @@ Partial Public Class RootContainer
                _element.TypeElement.IsSpare AndAlso Not _element.SPD
     End Function
 
-    Private Function _update_hovered_label(_figures As vdArray(Of vdPrimaries.vdFigure),
+    Private Function _update_hovered_label(_figures As vdArray(Of MiviTro.Professional.vdPrimaries.vdFigure),
                                            _point As gPoint) As Boolean
         Dim _pick = _label_pick_at(_figures, _point)
         ' From labels are left out of the hover state but can still open the right-click menu.
@@ -123,7 +123,7 @@ Partial Public Class RootContainer
         Return True
     End Function
 
-    Private Function _label_pick_for_right_click(_figures As vdArray(Of vdPrimaries.vdFigure),
+    Private Function _label_pick_for_right_click(_figures As vdArray(Of MiviTro.Professional.vdPrimaries.vdFigure),
                                                  _point As gPoint) As LabelMenuPick
         _pending_label_pick = _label_pick_at(_figures, _point)
         Return _pending_label_pick

@@ -244,13 +244,13 @@ Imports System.Drawing.Drawing2D
     Public Sub _install_spare_to_left_panel(_index As UInteger)
         _update()
         _panel_left.Update()
-        _panel_left._install_spare_to_index(_index, FeederSide.Left)
+        _panel_left._install_spare_to_index(_index, FeederSide.One)
     End Sub
 
     Public Sub _install_spare_to_right_panel(_index As UInteger)
         _update()
         _panel_right.Update()
-        _panel_right._install_spare_to_index(_index, FeederSide.Left)
+        _panel_right._install_spare_to_index(_index, FeederSide.One)
     End Sub
 
 
@@ -267,16 +267,16 @@ Imports System.Drawing.Drawing2D
 
     Public Sub _install_occupant_to_index(_occupant As StandardOccupant, _index As UInteger, _side As FeederSide) Implements PresentationPanel._install_occupant_to_index
         _correct_slot_for_reversal(_index)
-        If (_side = FeederSide.Left) Then
+        If (_side = FeederSide.One) Then
             _install_occupant_to_left_panel(_occupant, _index)
         Else
             _install_occupant_to_right_panel(_occupant, _index)
         End If
     End Sub
 
-    Public Sub _install_spare_to_index(_index As UInteger, Optional _side As FeederSide = FeederSide.Left) Implements PresentationPanel._install_spare_to_index, PresentationPanel._install_spare_to_index
+    Public Sub _install_spare_to_index(_index As UInteger, Optional _side As FeederSide = FeederSide.One) Implements PresentationPanel._install_spare_to_index
         _correct_slot_for_reversal(_index)
-        If (_side = FeederSide.Left) Then
+        If (_side = FeederSide.One) Then
             _install_spare_to_left_panel(_index)
         Else
             _install_spare_to_right_panel(_index)

@@ -3,5 +3,5 @@ Public Interface PresentationPanel
     ''' <summary>
     ''' Omitting the side places the spare on the Bottom side.
     ''' </summary>
-    Sub _install_spare_to_index(ByVal _index As UInteger, Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.Bottom)
+    Sub _install_spare_to_index(ByVal _index As UInteger, Optional ByVal _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
 End Interface

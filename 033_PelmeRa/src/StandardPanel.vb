@@ -939,7 +939,7 @@ Public Class StandardPanel
         Return _slot
     End Function
     Overridable Sub _install_spare_to_index(_index As UInt32,
-                                            Optional _side As FeederSide = Nothing) Implements PresentationPanel._install_spare_to_index, PresentationPanel._install_spare_to_index
+                                            Optional _side As FeederSide = FeederSide.One) Implements PresentationPanel._install_spare_to_index
         _spares(_index) = True
     End Sub
     Overridable Sub _install_occupant_to_slot(_occupant As StandardOccupant, _slot As UInt32)

@@ -81,6 +81,24 @@ Public Enum Phase
     [Three_P_WithoutNeutral_OneByThreeQuarters] = L1L2L3
     [_2_3_4] = L1L2L3
     [No_Neutral] = L1L2L3
+    ' Names the schematics (PelmeRa) use for the same phases.
+    [ph1] = L1
+    [PhaseA] = L1
+    [A] = L1
+    [ph2] = L2
+    [PhaseB] = L2
+    [B] = L2
+    [ph3] = L3
+    [PhaseC] = L3
+    [C] = L3
+    [LTHREE] = L1L2L3
+    [ph123] = L1L2L3
+    [ABC] = L1L2L3
+    [Tripolar] = L1L2L3
+    [LLLNE] = L1L2L3
+    [threeSwap] = L1L2L3
+    [threeNeg] = L1L2L3
+    [threeInv] = L1L2L3
     [No_Phase] = None
     [Not_Selected] = None
     ' Named by one caller with nothing that ties it to a value above.

@@ -71,7 +71,7 @@ Namespace Conductors
 
 #End Region ' Width
 
-        Default Public Overloads Overrides Property Layer(Optional _post_op As Boolean = False) As MiviTro.Professional.vdPrimaries.vdLayer Implements Primitives.BaseOM.Layer
+        Public Overloads Overrides Property Layer(Optional _post_op As Boolean = False) As MiviTro.Professional.vdPrimaries.vdLayer Implements Primitives.BaseOM.Layer
             Get
                 Return MyBase.Layer
             End Get

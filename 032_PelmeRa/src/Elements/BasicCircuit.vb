@@ -47,7 +47,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     Public __forced_display As Boolean
     <NonSerialized()> _
     Public _given_node_for_create_switchboard_for_supply As Tree.TreeNode
-    Public Property given_node_for_create_switchboard_for_supply As Tree.TreeNode
+    Public Property given_node_for_create_switchboard_for_supply As Tree.TreeNode Implements Primitives.CircuitOM.given_node_for_create_switchboard_for_supply
         Get
             Return _given_node_for_create_switchboard_for_supply
         End Get
@@ -157,7 +157,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         Internal._redo_label()
         Internal._preparations()
     End Sub
-    Public Property Swapped As Boolean
+    Public Property Swapped As Boolean Implements Primitives.CircuitOM.Swapped
         Get
             Return _being_swapped
         End Get
@@ -582,7 +582,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             _external_devices = value
         End Set
     End Property
-    Public Property Disposed() As Boolean
+    Public Property Disposed() As Boolean Implements Primitives.CircuitOM.Disposed
         Get
             Return _disposed
         End Get
@@ -643,7 +643,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             Return _copying_for_undo
         End Get
     End Property
-    Public Property RequiresDevicesInstallation() As Boolean
+    Public Property RequiresDevicesInstallation() As Boolean Implements Primitives.CircuitOM.RequiresDevicesInstallation
         Get
             Return _requires_devices_installation
         End Get
@@ -780,7 +780,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         Me._layer = _new_layer
 
         Internal.Layer = _new_layer
-        For Each conductor In Me._conductor
+        For Each conductor As Primitives.ConductorOM In Me._conductor
 
 
             If conductor IsNot Nothing Then
@@ -840,7 +840,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     Public Overrides Sub _make_invisible()
         _check_undo()
         MyBase._make_invisible()
-        For Each conductor In Me._conductor
+        For Each conductor As Primitives.ConductorOM In Me._conductor
             If conductor IsNot Nothing Then
 
                 conductor._make_invisible()
@@ -850,7 +850,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     Public Overrides Sub _make_visible()
         _check_undo()
         MyBase._make_visible()
-        For Each conductor In Me._conductor
+        For Each conductor As Primitives.ConductorOM In Me._conductor
             If conductor IsNot Nothing Then
 
                 conductor._make_visible()
@@ -933,7 +933,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         Set(ByVal value As ElectricalOMCommon.Elements.Phase)
         End Set
     End Property
-    Public Overridable Property Collapsed() As Boolean
+    Public Overridable Property Collapsed() As Boolean Implements Primitives.CircuitOM.Collapsed
         Get
             Return _collapsed
         End Get
@@ -968,7 +968,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     ''' <summary>
     ''' Goes straight to the base setter, so a subclass override of Displacement is not run.
     ''' </summary>
-    Public WriteOnly Property QuickDisplacement() As Object Implements Primitives.BaseOM.QuickDisplacement, Primitives.CircuitOM.QuickDisplacement
+    Public Overrides WriteOnly Property QuickDisplacement() As Object Implements Primitives.BaseOM.QuickDisplacement, Primitives.CircuitOM.QuickDisplacement
         Set(ByVal value As Object)
             _check_undo_ecs_matrix()
 
@@ -1026,7 +1026,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     End Sub
     Protected Sub _make_conductors_same_active()
 
-        For Each conductor In Me._conductor
+        For Each conductor As Primitives.ConductorOM In Me._conductor
 
             If conductor IsNot Nothing Then
                 conductor._undo_active = Me._undo_active
@@ -1268,7 +1268,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
 
         If Me._conductor IsNot Nothing Then
             _check_undo_layer()
-            For Each conductor In Me._conductor
+            For Each conductor As Primitives.ConductorOM In Me._conductor
                 If conductor IsNot Nothing Then
                     conductor.Layer = layer
                 End If
@@ -1354,7 +1354,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     <NonSerialized()> _
     Public Event DrawConductor(ByVal who As Primitives.CircuitOM) Implements Primitives.CircuitOM.DrawConductor
     <NonSerialized()> _
-    Public Event NeedLayout(ByVal who As Primitives.CircuitOM) Implements Primitives.CircuitOM.NeedLayout, Primitives.CircuitOM.NeedLayout
+    Public Event NeedLayout() Implements Primitives.CircuitOM.NeedLayout
 
 
     Public Function GetEnumerator() As IEnumerator(Of gPoint) Implements System.Collections.Generic.IEnumerable(Of gPoint).GetEnumerator
@@ -1847,7 +1847,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
     End Sub
     Protected _undergoing_replacement As Boolean
 
-    Public Property UndergoingReplacement As Boolean
+    Public Property UndergoingReplacement As Boolean Implements Primitives.CircuitOM.UndergoingReplacement
         Get
             Return _undergoing_replacement
         End Get

@@ -231,7 +231,7 @@ Namespace Elements
     End Sub
     Overridable Sub SetKind(ByVal kind As String)
         _check_undo()
-        CType(Graphic, CustomFigure).SetKind(kind)
+        CType(Graphic, VDFTypes.CustomFigure).SetKind(kind)
     End Sub
     Sub DefaultGraphic()
         Try
@@ -338,6 +338,13 @@ Namespace Elements
         End Set
     End Property
 
+    Public Overridable WriteOnly Property QuickDisplacement As Object Implements BaseOM.QuickDisplacement
+        Set(value As Object)
+            _check_undo_ecs_matrix()
+            Graphic.Displacement = value
+        End Set
+    End Property
+
     Public Overridable WriteOnly Property Displacement(Optional _cond As Boolean = False) As Object
         Set(value As Object)
             _check_undo_ecs_matrix()
@@ -362,7 +369,7 @@ Namespace Elements
         End Set
     End Property
 
-    Public Overrides Property BoundingBox As Box
+    Public Overridable Property BoundingBox As Box
         Get
             ' These figure types report their own layout box. The setter discards the value.
             If TypeOf Graphic Is FinalCircuit Then
@@ -378,7 +385,7 @@ Namespace Elements
 
         End Set
     End Property
-    Public Overrides Property BoundingBoxForConductors As Box
+    Public Overridable Property BoundingBoxForConductors As Box
         Set(value As Box)
 
         End Set

@@ -62,17 +62,6 @@ Namespace Elements
             Update()
         End Sub
 
-        ''' <summary>
-        '''  symbolize the capscule
-        ''' </summary>
-        ''' <remarks></remarks>
-        Public Overrides Sub CableSymbolization(Optional ByVal redraw As Boolean = True) Implements Primitives.CircuitOM.CableSymbolization
-            ' Undo is checked even when there is no group, in which case nothing else happens.
-            ' Otherwise symbolization is passed up to the circuit group.
-            _check_undo()
-            If Group Is Nothing Then Exit Sub
-            CType(Group, CircuitOM).CableSymbolization()
-        End Sub
         '
         ' Special
         '

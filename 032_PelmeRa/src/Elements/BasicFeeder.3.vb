@@ -30,7 +30,7 @@ Namespace Elements
             _connect_treenode_handlers()
         End Sub
 
-        Public Overrides Sub _presentation_mode_mirror_post_op(_original As CircuitOM) Implements PelmeRa.Primitives.DeviceManager._presentation_mode_mirror_post_op
+        Public Overrides Sub _presentation_mode_mirror_post_op(_original As CircuitOM)
             MyBase._presentation_mode_mirror_post_op(_original)
         End Sub
 

@@ -49,7 +49,7 @@ Namespace Elements
 
 #Region "Layer"
 
-        Public Overrides Property Layer(Optional ByVal _post_op As Boolean = False) As MiviTro.Professional.vdPrimaries.vdLayer Implements elementom.layer, Primitives.BaseOM.Layer
+        Public Overrides Property Layer(Optional ByVal _post_op As Boolean = False) As MiviTro.Professional.vdPrimaries.vdLayer Implements Primitives.BaseOM.Layer
             Get
                 Return MyBase.Layer(_post_op)
             End Get
@@ -76,11 +76,11 @@ Namespace Elements
             End Set
         End Property
 
-        Public Overrides Function clone() As ExposedOM Implements ElementOM.clone
+        Public Overrides Function clone() As ExposedOM
             Return New BasicFeeder(Of TypeGraphic, TypeGraphicConductor)(Me)
         End Function
 
-        Public Overrides Sub _add_to_layers_dictionary(ByVal _root_container As RootContainer, ByVal _layer As MiviTro.Professional.vdPrimaries.vdLayer) Implements ElementOM._add_to_layers_dictionary, Primitives.CircuitOM._add_to_layers_dictionary
+        Public Overrides Sub _add_to_layers_dictionary(ByVal _root_container As RootContainer, ByVal _layer As MiviTro.Professional.vdPrimaries.vdLayer) Implements Primitives.CircuitOM._add_to_layers_dictionary
             ' Layers are registered on the owning circuit, so Group must be a CircuitOM when this
             ' runs.
             CType(Group, CircuitOM)._add_to_layers_dictionary(_root_container, _layer)
@@ -113,7 +113,7 @@ Namespace Elements
             End If
         End Sub
 
-        Public Sub _connect_handlers() Implements ElementOM._connect_handlers, Primitives.FeederOM._connect_handlers
+        Public Sub _connect_handlers() Implements Primitives.FeederOM._connect_handlers
             _connect_graphics_handlers()
             _connect_treenode_handlers()
         End Sub
@@ -134,7 +134,7 @@ Namespace Elements
             Update()
         End Sub
 
-        Public Overrides Sub CableSymbolization(Optional ByVal redraw As Boolean = True, Optional ByVal for_refresh As Boolean = False) Implements elementom.CableSymbolization, Primitives.CircuitOM.CableSymbolization
+        Public Overrides Sub CableSymbolization(Optional ByVal redraw As Boolean = True, Optional ByVal for_refresh As Boolean = False) Implements Primitives.CircuitOM.CableSymbolization
             _check_undo()
             ' Symbolization is done by the owning circuit, always with redraw on and refresh off,
             ' whatever arguments are passed here. Without a group nothing is drawn.
@@ -264,7 +264,7 @@ Namespace Elements
         ''' </summary>
         Public Sub IncomerConductorHandler(ByVal Treenode As TreeNode,
                                            ByVal index As UInt32,
-                                           Optional ByRef _label_properties As LabelProperties = Nothing) Implements SwitchBoardElementOM.IncomerConductorHandler
+                                           Optional ByRef _label_properties As LabelProperties = Nothing) Implements FeederOM.IncomerConductorHandler
             If Group.Copying Then Exit Sub
             _check_undo()
             Dim _lindex As UInteger
@@ -292,12 +292,12 @@ Namespace Elements
             End If
         End Sub
 
-        Public Sub InstallIncomerConductor() Implements SwitchBoardElementOM.InstallIncomerConductor
+        Public Sub InstallIncomerConductor() Implements FeederOM.InstallIncomerConductor
             _check_undo()
             Internal.install_conductor(CableSymbolizationString())
         End Sub
 
-        Public Sub RemoveIncomerConductor() Implements SwitchBoardElementOM.RemoveIncomerConductor
+        Public Sub RemoveIncomerConductor() Implements FeederOM.RemoveIncomerConductor
             _check_undo()
             Dim _lindex As UInteger
             Internal._remove_conductor(_lindex)

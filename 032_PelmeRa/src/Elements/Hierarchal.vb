@@ -121,7 +121,7 @@ Namespace Elements
 #End Region
 
 
-        Property coord As IntRef()
+        Property coord As IntRef() Implements ComparableBaseOM.coord
             Get
                 Return _coord
             End Get
@@ -174,7 +174,7 @@ Namespace Elements
         End Function
 
 
-        Public Overridable Property _undo_active As Boolean
+        Public Overridable Property _undo_active As Boolean Implements ComparableBaseOM._undo_active
             Get
                 ' Undo tracking stays off while the root container is deserializing.
                 Return _active AndAlso Not RootContainer._deserializing

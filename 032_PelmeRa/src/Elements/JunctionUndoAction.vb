@@ -1,6 +1,5 @@
 Imports MiviTro.Professional.vdCollections
 Imports PelmeRa.Primitives
-Imports PelmeRa.Primitives.CircuitOM
 Namespace Elements
     Friend Class ConductorLayerUndoAction
         Inherits ConductorUndoAction

@@ -15,7 +15,7 @@ Imports MiviTro.Professional.vdObjects
 
 Namespace Groups
 Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, FeederOM})
-    Inherits GroupOM
+    Implements GroupOM
     Implements CircuitOM, IEnumerable(Of gPoint), ISerializable, IUndoRedo, IUndoHistoryOwner
 
 #Region "Fields"
@@ -307,7 +307,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 
     End Sub
 
-    Public Sub _on_vdgroup_deserialized_callback(_list As ExtendedList) Implements CircuitOM._on_vdgroup_deserialized_callback, Primitives.CircuitOM._on_vdgroup_deserialized_callback
+    Public Sub _on_vdgroup_deserialized_callback(_list As ExtendedList) Implements CircuitOM._on_vdgroup_deserialized_callback
 
     End Sub
 
@@ -504,8 +504,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 #End Region
 #Region "Implementation FigureOM"
 
-    Public Property vdGroup As MiviTro.Professional.vdPrimaries.vdGroup _
-        Implements FigureOM.vdGroup
+    Public Property vdGroup As MiviTro.Professional.vdPrimaries.vdGroup
         Get
             Return Nothing
         End Get
@@ -514,7 +513,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
         End Set
     End Property
 
-    Public Overridable Property coord As IntRef() Implements CircuitOM.coord
+    Public Overridable Property coord As IntRef() Implements CircuitOM.coord, Primitives.ComparableBaseOM.coord
         Get
             Return Source.coord
         End Get
@@ -548,7 +547,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 
             ' Switchboards are placed in the second loop, by their index in ManagedSwitchboards
             ' rather than in Atoms.
-            For Each _circuit In Me.Atoms.Store.Where(Function(_c) TryCast(_c, SwitchBoardOM) Is Nothing)
+            For Each _circuit As CircuitOM In Me.Atoms.Store.Where(Function(_c) TryCast(_c, SwitchBoardOM) Is Nothing)
 
                 _setcoord_no_order(Atoms.IndexOf(_circuit), _circuit)
             Next
@@ -590,12 +589,12 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 
             _source.coord = value
 
-            For Each _circuit In Atoms.Store.Where(Function(_c) TryCast(_c, SwitchBoardOM) Is Nothing)
+            For Each _circuit As CircuitOM In Atoms.Store.Where(Function(_c) TryCast(_c, SwitchBoardOM) Is Nothing)
 
                 _setcoord_no_order(Atoms.IndexOf(_circuit), _circuit)
             Next
 
-            For Each _circuit In ManagedSwitchboards.Store
+            For Each _circuit As CircuitOM In ManagedSwitchboards.Store
 
                 _setcoord_no_order(ManagedSwitchboards.IndexOf(_circuit), _circuit)
             Next

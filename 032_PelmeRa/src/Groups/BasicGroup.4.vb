@@ -431,7 +431,7 @@ Namespace Groups
             End Set
         End Property
 
-        Protected Property NeedsLayout As Boolean Implements GroupOM.NeedsLayout
+        Protected Property NeedsLayout As Boolean
             Get
                 Return _needs_layout
             End Get
@@ -479,7 +479,7 @@ Namespace Groups
                 _no_need_layout_lock = Nothing
             End If
         End Sub
-        Public Property UndergoingReplacement As Boolean Implements VDFTypes.ConductorGroupOM._UndergoingReplacement
+        Public Property UndergoingReplacement As Boolean Implements Primitives.CircuitOM.UndergoingReplacement
             Get
                 Return _undergoing_replacement
             End Get
@@ -491,19 +491,19 @@ Namespace Groups
         ''' The device change goes to the source feeder first. After that the group updates and asks
         ''' its layout group for a new layout.
         ''' </summary>
-        Public Overridable Sub InstallContactDevice(device As VDFTypes.Device) Implements VDFTypes.DeviceHolderOM.InstallContactDevice, Primitives.CircuitOM.InstallContactDevice
+        Public Overridable Sub InstallContactDevice(device As VDFTypes.Device) Implements Primitives.CircuitOM.InstallContactDevice
             _check_undo()
             _source.InstallContactDeviceFromGroup(device)
             Update()
             RaiseNeedLayout()
         End Sub
-        Public Overridable Sub InstallContactDeviceAt(device As VDFTypes.Device, lindex As UInteger) Implements VDFTypes.DeviceHolderOM.InstallContactDeviceAt, Primitives.CircuitOM.InstallContactDeviceAt
+        Public Overridable Sub InstallContactDeviceAt(device As VDFTypes.Device, lindex As UInteger) Implements Primitives.CircuitOM.InstallContactDeviceAt
             _check_undo()
             _source.InstallContactDeviceAtFromGroup(device, lindex)
             Update()
             RaiseNeedLayout()
         End Sub
-        Public Overridable Sub RemoveContactDeviceAt(lindex As UInteger) Implements VDFTypes.DeviceHolderOM.RemoveContactDeviceAt, Primitives.CircuitOM.RemoveContactDeviceAt
+        Public Overridable Sub RemoveContactDeviceAt(lindex As UInteger) Implements Primitives.CircuitOM.RemoveContactDeviceAt
             _check_undo()
             _source.RemoveContactDeviceAtFromGroup(lindex)
             Update()

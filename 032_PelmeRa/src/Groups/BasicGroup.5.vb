@@ -333,7 +333,7 @@ Namespace Groups
             End If
         End Sub
 
-        Public Property Disposed As Boolean
+        Public Property Disposed As Boolean Implements Primitives.CircuitOM.Disposed
             Get
                 Return _source.Disposed
             End Get

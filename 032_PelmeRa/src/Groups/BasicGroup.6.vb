@@ -99,7 +99,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
             Me.Source.Copy = value
         End Set
     End Property
-    Public Property RequiresDevicesInstallation As Boolean
+    Public Property RequiresDevicesInstallation As Boolean Implements Primitives.CircuitOM.RequiresDevicesInstallation
         Get
             Return Me.Source.RequiresDevicesInstallation
         End Get
@@ -204,7 +204,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     ''' See the base class for more information
     ''' </summary>
     ''' <remarks></remarks>
-    Public Overridable Property Internal As Object Implements FeederOM.Internal
+    Public Overridable Property Internal As Object Implements BaseOM.Internal
         Get
             ' Assignments are ignored; the value always comes from the source.
             Return Me._source.Internal
@@ -292,7 +292,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     See the base class for more information
     ''' </summary>
     ''' <remarks></remarks>
-    Public Property Floating As Boolean Implements FeederOM.Floating
+    Public Property Floating As Boolean Implements GroupOM.Floating
         ''' <summary>
         '''     See the base class for more information
         ''' </summary>
@@ -317,7 +317,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     Used to tigger to nosouce_coup depenency.
     ''' </summary>
     ''' <remarks></remarks>
-    Public Property CoupledNoSource As Boolean Implements LayoutOM.CoupledNoSource
+    Public Property CoupledNoSource As Boolean
         ''' <summary>
         '''     See the base class for more information
         ''' </summary>
@@ -489,7 +489,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     Disables the Update() method, and returns the GUID representing who has locked the Update..
     ''' </summary>
     ''' <remarks></remarks>
-    Public Function DisableUpdate() As Guid Implements LayoutOM.DisableUpdate
+    Public Function DisableUpdate() As Guid Implements GroupOM.DisableUpdate
         ' Only the first caller gets a new lock id; while a lock is held, further calls return
         ' Nothing and leave the existing lock in place.
         If Me._disable_update_lock IsNot Nothing Then Return Nothing
@@ -500,7 +500,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     Releases the Lock of this layout to the update procedure.
     ''' </summary>
     ''' <remarks></remarks>
-    Public Function EnableUpdate(ByVal _lock As Guid) As Guid Implements LayoutOM.EnableUpdate
+    Public Function EnableUpdate(ByVal _lock As Guid) As Guid Implements GroupOM.EnableUpdate
         ' Only the exact Guid handed out by DisableUpdate releases the lock; any other value is
         ' ignored without error, and the result is always Nothing.
         If Me._disable_update_lock IsNot Nothing AndAlso _lock.Equals(Me._disable_update_lock) Then
@@ -544,7 +544,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     See the base class for more information
     ''' </summary>
     ''' <remarks></remarks>
-    Public Overridable Overloads Sub Update() Implements LayoutOM.Update
+    Public Overridable Overloads Sub Update() Implements BaseOM.Update
         ' Groups with no layer, or whose internal object is not registered with the document, are
         ' neither measured nor reported to the root container.
         If Me.Layer Is Nothing Or Not Me.Internal.IsDocumentRegister Then Exit Sub
@@ -603,7 +603,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     See the base property for more information
     ''' </summary>
     ''' <remarks></remarks>
-    Public Overridable Property BoundingBoxForConductors As Box Implements LayoutOM.BoundingBoxForConductors
+    Public Overridable Property BoundingBoxForConductors As Box
         Get
             Return New Box(Me._b_for_conductors)
         End Get
@@ -616,7 +616,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     See the base property for more information
     ''' </summary>
     ''' <remarks></remarks>
-    Public Property BoundingBoxNoIncomer As Box Implements LayoutOM.BoundingBoxNoIncomer
+    Public Property BoundingBoxNoIncomer As Box
         Get
             Return New Box(Me._b_no_incomer)
         End Get
@@ -658,7 +658,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     Forces a Box Update on the decendant source component.
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub SymbolUpdate() Implements LayoutOM.SymbolUpdate, Primitives.CircuitOM.SymbolUpdate
+    Public Sub SymbolUpdate() Implements Primitives.CircuitOM.SymbolUpdate
         Me._check_undo()
         Me.Source.SymbolUpdate()
     End Sub

@@ -5,7 +5,7 @@ Imports Wintellect.PowerCollections
 
 Namespace Groups
 Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, New})
-    Inherits GroupOM
+    Implements GroupOM
     Implements CircuitOM
     Implements IEnumerable(Of gPoint)
     Implements Runtime.Serialization.ISerializable
@@ -379,25 +379,6 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         Return _undo_history.HasUndo AndAlso CType(_undo_history, Elements.FiguresUndoHistory)._has_replacement_undo()
     End Function
 
-    Partial Public Class GroupReplaceUndoAction
-        Inherits Undo.SetSourceUndoAction
-
-        Private _group As BasicGroup(Of SourceType)
-
-
-        Friend _circuit_guid_to_restore As Guid?
-        Friend _circuit_side_to_restore As VDFTypes.FeederSide?
-        Friend _circuit_index_to_restore As UInt32?
-
-        Public Sub New(_sndr As BasicGroup(Of SourceType), _new_copy As BasicGroup(Of SourceType))
-            ' The base action receives this group's source as the undo target, followed by the
-            ' copy's source and then the current source.
-            MyBase.New(CType(_sndr.Source, ElectricalOMCommon.Undo.IUndoRedo), _new_copy.Source, _sndr.Source)
-            Me._group = _sndr
-            Me._copy = _new_copy
-            Me._original = _sndr
-        End Sub
-    End Class
 
     Protected Function _create_undo_action_from_copy(_copy As BasicGroup(Of SourceType))
         ' Records the replacement of this group by the given copy as one undo item.

@@ -145,7 +145,7 @@ Namespace Groups
             Me._check_undo()
             Me.AllSwitchboards.Insert(_index, _switchboard)
         End Sub
-        Public Property Swapped As Boolean
+        Public Property Swapped As Boolean Implements Primitives.CircuitOM.Swapped
             Get
                 ' Swapped shares its storage with PendingSearch.
                 Return PendingSearch
@@ -197,7 +197,7 @@ Namespace Groups
         Protected Overridable Sub _remove_figures()
             _check_undo_layer()
             _remove_figure_internal(Me)
-            For Each _circuit In Me.Atoms.Store
+            For Each _circuit As CircuitOM In Me.Atoms.Store
                 _remove_figure_internal(_circuit)
             Next
         End Sub
@@ -284,7 +284,7 @@ Namespace Groups
             Next
         End Sub
         ''We need to know data for whether to make the downstream active or not
-        Overridable Property _undo_active As Boolean
+        Overridable Property _undo_active As Boolean Implements Primitives.ComparableBaseOM._undo_active
             Get
                 If Not _source Is Nothing Then
                     Return _source._undo_active AndAlso Not RootContainer._deserializing
@@ -345,7 +345,7 @@ Namespace Groups
             Dim _group As GroupOM
             ' Child groups are refreshed first; this group updates at most once, and the flag
             ' is cleared before Update so a re-entrant call does not repeat it.
-            For Each _circuit In Me.Atoms.ActualStore
+            For Each _circuit As CircuitOM In Me.Atoms.ActualStore
                 _group = TryCast(_circuit, GroupOM)
                 If Not _group Is Nothing Then
                     _group._refresh()

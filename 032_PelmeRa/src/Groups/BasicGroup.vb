@@ -111,7 +111,7 @@ Namespace Groups
         <NonSerialized()>
         Public _given_node_for_create_switchboard_for_supply As ElectricalOMCommon.Tree.TreeNode
 
-        Public Property given_node_for_create_switchboard_for_supply As ElectricalOMCommon.Tree.TreeNode
+        Public Property given_node_for_create_switchboard_for_supply As ElectricalOMCommon.Tree.TreeNode Implements Primitives.CircuitOM.given_node_for_create_switchboard_for_supply
 
             Get
                 Return _given_node_for_create_switchboard_for_supply
@@ -326,7 +326,7 @@ Namespace Groups
 
 #Region "Circuits"
 
-        Public ReadOnly Property Circuits As BasicContainer(Of CircuitOM) Implements SupplyOM.Circuits
+        Public ReadOnly Property Circuits As BasicContainer(Of CircuitOM) Implements GroupOM.Circuits
 
             Get
                 Return Atoms
@@ -684,7 +684,7 @@ Namespace Groups
 
         Protected _orphaned As Boolean
 
-        Overridable Property Orphaned As Boolean Implements SupplyOM.Orphaned
+        Overridable Property Orphaned As Boolean Implements GroupOM.Orphaned
 
             Get
                 Return _orphaned
@@ -792,7 +792,7 @@ Namespace Groups
         ''' Unlike UntetheredInternal, a real change here also runs _post_untether after the undo
         ''' snapshot.
         ''' </summary>
-        Public Overridable Property Untethered As Boolean Implements VDFTypes.MovingShapeContainer.Untethered
+        Public Overridable Property Untethered As Boolean Implements GroupOM.Untethered
 
             Get
                 Return Me._untethered

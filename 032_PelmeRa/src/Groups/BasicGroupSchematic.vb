@@ -80,7 +80,7 @@ Namespace Groups
         Public Overridable Sub _LRemoveItem(ByVal item As Object, ByRef visited As List(Of Object)) Implements Primitives.GroupOM._LRemoveItem
         End Sub
 
-        Public Overridable Sub AddInternal(ByVal where As CircuitOM, ByVal idx As UInteger) Implements LayoutOM.AddInternal
+        Public Overridable Sub AddInternal(ByVal where As CircuitOM, ByVal idx As UInteger)
             _check_undo()
             Atoms.Insert(idx, where)
             _handle_coord_and_floating(where, idx)
@@ -97,7 +97,7 @@ Namespace Groups
         End Sub
 
 
-        Public Overridable Function AddInternal(ByVal where As CircuitOM) As UInteger Implements LayoutOM.AddInternal
+        Public Overridable Function AddInternal(ByVal where As CircuitOM) As UInteger
             _check_undo()
             ' The index returned by Add is what coordinates are set from, so outside references to
             ' this slot match the layout.
@@ -255,7 +255,7 @@ Namespace Groups
 #Region "Containers Implementation - Atoms (ways and sources)"
 
         'Defines the content of the container - Attention! assume that item is being placed below the position insert sequence NextPos
-        Public Overridable ReadOnly Property ElementFromStore(ByVal idx As Integer) As CircuitOM Implements LayoutOM.ElementFromStore
+        Public Overridable ReadOnly Property ElementFromStore(ByVal idx As Integer) As CircuitOM Implements GroupOM.ElementFromStore
             Get
                 Return Atoms.ElementAt(idx)
             End Get
@@ -263,7 +263,7 @@ Namespace Groups
 
 #Region "Collapsed"
 
-        Public Overridable Property Collapsed As Boolean Implements LayoutOM.Collapsed
+        Public Overridable Property Collapsed As Boolean Implements Primitives.CircuitOM.Collapsed
             Get
                 Return Me.Source.Collapsed
             End Get
@@ -273,7 +273,7 @@ Namespace Groups
             End Set
         End Property
 
-        Public Overridable ReadOnly Property Collapsed(ByVal idx As Integer) As Boolean Implements LayoutOM.Collapsed
+        Public Overridable ReadOnly Property Collapsed(ByVal idx As Integer) As Boolean
             Get
                 ' Atoms is checked first, then the managed switchboards; an index with neither
                 ' gives False.
@@ -442,7 +442,7 @@ Namespace Groups
         Protected Overridable Sub _resize_post_op()
         End Sub
 
-        Public Sub Resize(ByVal u As UInteger) Implements LayoutOM.Resize
+        Public Sub Resize(ByVal u As UInteger) Implements GroupOM.Resize
             _check_undo()
             ' Unlike _LengthChangingHandler, this always runs the pre-op and resizes all three
             ' containers, Atoms included.
@@ -485,7 +485,7 @@ Namespace Groups
             Return FeederSide.One
         End Function
 
-        Public Overridable Function _position_information(Optional ByVal _include_inactive As Boolean = False) As List(Of PositionInformation) Implements LayoutOM._position_information
+        Public Overridable Function _position_information(Optional ByVal _include_inactive As Boolean = False) As List(Of PositionInformation) Implements GroupOM._position_information
             Dim _position_info As New List(Of PositionInformation)
             ' One entry per atom slot, empty slots included, with the slot number as the index.
             For i As Integer = 0 To Atoms.Length - 1            '  We alredy make it for the ways in _getiway method below.
@@ -494,7 +494,7 @@ Namespace Groups
             Return _position_info
         End Function
 
-        Public Overridable Function _position_information_of_circuit(ByVal circuit As CircuitOM, Optional ByVal _include_inactive As Boolean = False) As PositionInformation Implements LayoutOM._position_information_of_circuit
+        Public Overridable Function _position_information_of_circuit(ByVal circuit As CircuitOM, Optional ByVal _include_inactive As Boolean = False) As PositionInformation Implements GroupOM._position_information_of_circuit
             Dim _index_of_circuit = Atoms.IndexOf(circuit)
             ' A circuit not in Atoms gives Nothing rather than a position.
             If _index_of_circuit >= 0 Then
@@ -589,7 +589,7 @@ Namespace Groups
         End Function
 
         '1.820.7 _find_way_of_circuit_in_switchboard
-        Public Overridable Function _way_of_circuit_in_switchboard(ByVal circuit As CircuitOM, ByVal phase_type As Integer, Optional db_style As Boolean = False) As Integer Implements LayoutOM._way_of_circuit_in_switchboard
+        Public Overridable Function _way_of_circuit_in_switchboard(ByVal circuit As CircuitOM, ByVal phase_type As Integer, Optional db_style As Boolean = False) As Integer
             If circuit Is Nothing Then
                 Return -1
             End If
@@ -602,7 +602,7 @@ Namespace Groups
             ElseIf TypeOf (circuit) Is SwitchBoardOM Then
                 Dim sb_parent As SwitchBoardOM = DirectCast(circuit, SwitchBoardOM)
                 If sb_parent.AutoSpareNode IsNot Nothing AndAlso sb_parent.AutoSpareNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.typeSpare Then
-                    Return DirectCast(sb_parent.AutoSpareNode, spare).next_way
+                    Return DirectCast(sb_parent.AutoSpareNode, ElectricalOMCommon.spare).next_way
                 End If
                 ' A switchboard not found here falls back to supply index 0, so it gets way
                 ' Ceiling(1 / phase_type), which is 1 for phase_type 1 to 3.

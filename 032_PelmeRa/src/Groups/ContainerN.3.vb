@@ -131,7 +131,7 @@ Namespace Groups
         ''' Also outputs the child and the slot's local index, which Add needs because children are
         ''' addressed locally.
         ''' </summary>
-        Public Function _first_available_index(ByVal ph As Phase, ByRef _container As ContainerType, ByRef _container_index As UInteger) As Int32
+        Public Overloads Function _first_available_index(ByVal ph As Phase, ByRef _container As ContainerType, ByRef _container_index As UInteger) As Int32
             Dim total_len As Int32
             For Each _container In Me._containers
                 Dim _index As Int32

@@ -217,7 +217,7 @@ Namespace Groups
         ''' <summary>
         ''' The figure is stored only when a new undo step could be opened.
         ''' </summary>
-        Public Overridable Sub _force_undo_history() Implements Undo.IUndoHistoryOwner._force_undo_history, Primitives.CircuitOM._force_undo_history
+        Public Overridable Sub _force_undo_history() Implements Primitives.CircuitOM._force_undo_history
 
             If Me._begin_undo() Then
                 Me._store_figure_for_undo()

@@ -150,7 +150,7 @@ Namespace Layouts
         Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
 
             MyBase.New(info, context)
-            If Functions.BetaVersionOldOpening Then Return
+            If ElectricalOMCommon.Functions.BetaVersionOldOpening Then Return
             For Each entry As SerializationEntry In info
 
                 If entry.Name = "__acting_extension" Then
@@ -197,7 +197,7 @@ Namespace Layouts
         ''' the upstream db, which is the first non-extension ancestor. This only happens when that
         ''' db is a LeveledOM with levels. The base step always runs last.
         ''' </summary>
-        Protected Overrides Sub _added_post_op_finally(ByVal node As ElectricalOMCommon.Tree.TreeNode)
+        Protected Overridable Sub _added_post_op_finally(ByVal node As ElectricalOMCommon.Tree.TreeNode)
 
             If Me.Copying Then Return
 
@@ -573,7 +573,7 @@ Namespace Layouts
         ''' Extension boards nested on side One add their circuits first, then this board's own.
         ''' Only atoms that are not groups go into _final_circuits.
         ''' </summary>
-        Public Sub _layout_final_circuits(ByVal _source_box As Box, ByVal _final_circuits As List(Of CircuitOM)) Implements LayoutOM._layout_final_circuits, Primitives.ExtensionBoardOM._layout_final_circuits
+        Public Overrides Sub _layout_final_circuits(ByVal _source_box As Box, ByVal _final_circuits As List(Of CircuitOM)) Implements Primitives.ExtensionBoardOM._layout_final_circuits
 
             Dim _layout As ExtensionBoardOM
 
@@ -589,7 +589,7 @@ Namespace Layouts
         ''' <summary>
         ''' Recurses into nested extension boards. Empty slots and groups get no conductor.
         ''' </summary>
-        Public Sub _draw_conductors_extension_board() Implements LayoutOM._draw_conductors_extension_board, Primitives.ExtensionBoardOM._draw_conductors_extension_board
+        Public Overrides Sub _draw_conductors_extension_board() Implements Primitives.ExtensionBoardOM._draw_conductors_extension_board
 
             Dim _circuit As CircuitOM
 

@@ -61,10 +61,10 @@ Namespace Layouts
 
         Private Function _upstream_index1(ByRef _supply As LayoutOM,
                                           ByRef _index As UInteger,
-                                          ByRef _eside As VDFTypes.FeederSide) As UInteger Implements ExtensionBoardOM._upstream_index
+                                          ByRef _eside As VDFTypes.FeederSide) As UInteger
             Return _upstream_index(_supply, _index, _eside)
         End Function
-        Public Overrides Function clone() As ExposedOM Implements ExposedOM.clone
+        Public Overrides Function clone() As ExposedOM
             Return New BaseExtensionBoard(Of SourceType, ContainerType)(Me)
         End Function
 

@@ -238,7 +238,7 @@ Namespace Layouts
         ''' Otherwise a circuit is built according to the node's type name.
         ''' </summary>
         ''' <summary>The circuit takes the phase its tree node stands on.</summary>
-        Protected Overridable Sub _apply_phase(ByVal _circuit As Primitives.CircuitOM, ByVal node As ElectricalOMCommon.Tree.TreeNode)
+        Protected Overridable Sub _apply_phase(ByVal _circuit As Primitives.CircuitOM, ByVal node As ElectricalOMCommon.Tree.TreeNode) Implements Primitives.LayoutOM._apply_phase
             _circuit.Phase = ElectricalOMCommon.element._find_phase(node)
         End Sub
 

@@ -52,7 +52,7 @@ Namespace Layouts
         Public Overridable Function _condition_for_clear_way(_kc As CircuitOM) As Boolean Implements LayoutOM._condition_for_clear_way
             ' Groups are never cleared. An empty way is cleared only in compacted mode, and a
             ' circuit's way is cleared when it is not shown in the current mode.
-            If Not _kc Is Nothing AndAlso Not TypeOf (_kc) Is GroupOM AndAlso CBool(Functions._way_not_shown(_kc, CompactedMode)) Then
+            If Not _kc Is Nothing AndAlso Not TypeOf (_kc) Is GroupOM AndAlso CBool(PelmeRa.Elements.Functions._way_not_shown(_kc, CompactedMode)) Then
                 Return True
             ElseIf _kc Is Nothing And _compacted_mode Then
                 Return True
@@ -200,49 +200,6 @@ Namespace Layouts
         End Sub
 #End Region
 
-        <Serializable()>
-        Partial Protected Class _conductor_padding_action
-            Inherits Action
-
-            Public Sub New()
-            End Sub
-
-            Public Sub New(_old_value As gPoint, _supply As CircuitOM, _layout As BasicLayout(Of SourceType), _index As UInteger)
-                Me._old_value = _old_value
-                Me._supply = _supply
-                Me._layout = _layout
-                Me._index = _index
-            End Sub
-
-            Public _new_value As gPoint
-            Protected _old_value As gPoint
-            Protected _supply As CircuitOM
-            Protected _layout As BasicLayout(Of SourceType)
-            Protected _index As UInteger
-
-            Public Overrides Sub undo()
-                IM = True
-                MyBase.undo()
-                ' This writes straight to the dictionary rather than through ConductorPadding, so
-                ' replaying the step does not record another undo item.
-                _layout._conductor_padding(_layout._retrieve_key(_supply, _index)) = New gPoint(_old_value)
-                IM = False
-                _layout._recreate_conductor_padding()
-            End Sub
-
-            Public Overrides Sub redo()
-                IM = True
-                MyBase.redo()
-                _layout._conductor_padding(_layout._retrieve_key(_supply, _index)) = New gPoint(_new_value)
-                IM = False
-                _layout._recreate_conductor_padding()
-            End Sub
-#Region ":--- XML Reader"
-
-
-#End Region
-
-        End Class
 
 
 

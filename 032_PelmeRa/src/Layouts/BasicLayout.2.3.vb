@@ -11,7 +11,7 @@ Namespace Layouts
    Partial Public MustInherit Class BasicLayout(Of SourceType As {New, Class, FeederOM})
         Inherits BasicGroup(Of SourceType)
       Implements LayoutOM
-        Public Overridable Sub _Defaults() Implements Primitives.BaseOM._Defaults
+        Public Overridable Sub _Defaults()
             _connect_handlers()
             _prelayout_handler_after = Function() Nothing
             _default_padding()

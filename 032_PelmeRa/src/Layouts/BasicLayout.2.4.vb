@@ -148,7 +148,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Public Overridable Sub ShowConductor() Implements LayoutOM.ShowConductor
+        Public Overridable Sub ShowConductor()
             _ShowConductor()
         End Sub
 

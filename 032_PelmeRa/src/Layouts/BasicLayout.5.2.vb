@@ -58,7 +58,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
                 _current_circuit_is_used = Not TypeOf _cir Is GroupOM OrElse (TypeOf _cir.TreeNode Is element AndAlso DirectCast(_cir.TreeNode, element).Floating)
                 ' A single-phase circuit holds its way as necessary only when the layout itself is
                 ' single-phase.
-                If Functions._single_phase(_cir.Phase) Then
+                If PelmeRa.Elements.Functions._single_phase(_cir.Phase) Then
                     If _single_phase Then
                         _way_necessary = True
                     End If
@@ -202,7 +202,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         Return True
     End Function
 
-    Private Function _pre_shift_check1(_f As Object, _start_index As Integer, _stop_index As Integer, _step As Integer, _all_switchboards As BasicContainer(Of CircuitOM), _treated_circuit As CircuitOM) As Boolean Implements LayoutOM._pre_shift_check
+    Private Function _pre_shift_check1(_f As Object, _start_index As Integer, _stop_index As Integer, _step As Integer, _all_switchboards As BasicContainer(Of CircuitOM), Optional _treated_circuit As CircuitOM = Nothing) As Boolean
         Return _pre_shift_check(_f, _start_index, _stop_index, _step, _all_switchboards, _treated_circuit)
     End Function
 
@@ -210,7 +210,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         _pre_shift_op(_to_function, _from_function, _feeder, _feeder_clone, _atoms, _managed_switchboards, _all_switchboards)
     End Sub
 
-    Private Function _check_move_below1(_from_function As Object, _drop_node As element, _target_node As element, ByRef _target_node_circuit_index As Integer, ByRef _drop_node_circuit_index As Integer, ByRef _future_drop_node_circuit_index As Integer, ByRef _step_size As Integer, _atoms As BasicContainer(Of CircuitOM), _managed_switchboards As BasicContainer(Of CircuitOM), _all_switchboards As BasicContainer(Of CircuitOM), spare_index As Integer) As Boolean Implements LayoutOM._check_move_below
+    Private Function _check_move_below1(_from_function As Object, _drop_node As element, _target_node As element, ByRef _target_node_circuit_index As Integer, ByRef _drop_node_circuit_index As Integer, ByRef _future_drop_node_circuit_index As Integer, ByRef _step_size As Integer, _atoms As BasicContainer(Of CircuitOM), _managed_switchboards As BasicContainer(Of CircuitOM), _all_switchboards As BasicContainer(Of CircuitOM), Optional spare_index As Integer = -1) As Boolean
         Return _check_move_below(_from_function, _drop_node, _target_node, _target_node_circuit_index, _drop_node_circuit_index, _future_drop_node_circuit_index, _step_size, _atoms, _managed_switchboards, _all_switchboards, spare_index)
     End Function
 End Class

@@ -22,7 +22,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         If _node Is Nothing Then
             Return True
         End If
-        Dim _spare_node As spare = TryCast(_node, spare)
+        Dim _spare_node As ElectricalOMCommon.spare = TryCast(_node, ElectricalOMCommon.spare)
         ' A spare is free only while no switchboard occupies it.
         If _spare_node IsNot Nothing AndAlso (Not _spare_node.OccupiedBySwitchboard) Then
             Return True
@@ -30,7 +30,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         Return False
     End Function
     Private Shared Function _circuit_of_node(_node As Object) As Primitives.CircuitOM
-        If _node Is Nothing OrElse TypeOf _node Is spare Then
+        If _node Is Nothing OrElse TypeOf _node Is ElectricalOMCommon.spare Then
             Return Nothing
         End If
         ' A failed cast gives Nothing instead of throwing.

@@ -109,7 +109,7 @@ Namespace Layouts
         ''' The interface call is forwarded to the overridable method, so subclass overrides take
         ''' effect through LayoutOM too.
         ''' </summary>
-        Private Function _retrieve_number_of_modules_internal(_side As FeederSide) As UInteger Implements LayoutOM._retrieve_number_of_modules
+        Private Function _retrieve_number_of_modules_internal(Optional _side As FeederSide = FeederSide.One) As UInteger
             Return Me._retrieve_number_of_modules(_side)
         End Function
 

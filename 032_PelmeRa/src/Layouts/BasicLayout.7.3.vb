@@ -107,7 +107,7 @@ Namespace Layouts
         Protected Overridable Function _retrieve_number_of_modules(Optional ByVal _side As PelmeRa.VDFTypes.FeederSide = FeederSide.One) As UInteger Implements Primitives.LayoutOM._retrieve_number_of_modules
             Return Me._obtain_all_dbs_for_supply_side_padding(_side).Count
         End Function
-        Private Function _retrieve_number_of_modules_Alias(ByVal _side As PelmeRa.VDFTypes.FeederSide) As UInteger Implements Primitives.LayoutOM._retrieve_number_of_modules
+        Private Function _retrieve_number_of_modules_Alias(Optional ByVal _side As PelmeRa.VDFTypes.FeederSide = PelmeRa.VDFTypes.FeederSide.One) As UInteger
             Return Me._retrieve_number_of_modules(_side)
         End Function
         ''' <summary>
@@ -147,7 +147,7 @@ Namespace Layouts
                 Return False
             End If
         End Function
-        Public Overrides Function _Add(ByVal where As Primitives.CircuitOM) As UInteger
+        Public Overridable Function _Add(ByVal where As Primitives.CircuitOM) As UInteger
             Me._check_undo()
             MyBase._Add(where)
             ' While copying, the terminal reset and preparations are skipped and only the initial
@@ -158,7 +158,7 @@ Namespace Layouts
             End If
             Me._SendForInitialLayout(where)
         End Function
-        Public Overrides Sub _Add(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger)
+        Public Overridable Sub _Add(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger)
             Me._check_undo()
             MyBase._Add(where, idx)
             If (Not Me.Copying) Then
@@ -198,13 +198,13 @@ Namespace Layouts
 
         End Sub
 
-        Public Overrides Sub _Paste(ByVal where As Primitives.CircuitOM) Implements Primitives.LayoutOM._Paste
+        Public Overridable Sub _Paste(ByVal where As Primitives.CircuitOM) Implements Primitives.LayoutOM._Paste
 
             Me._check_undo()
             MyBase._Paste(where)
             Me._SendForInitialLayout(where)
         End Sub
-        Public Overrides Sub _Paste(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger) Implements Primitives.LayoutOM._Paste
+        Public Overridable Sub _Paste(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger) Implements Primitives.LayoutOM._Paste
             Me._check_undo()
             MyBase._Paste(where, idx)
             Me._SendForInitialLayout(where, idx)
@@ -213,7 +213,7 @@ Namespace Layouts
         ''' The index and side are captured before the cut so the relayout targets the side the
         ''' circuit came from.
         ''' </summary>
-        Public Overrides Sub _Cut(ByVal where As Primitives.CircuitOM)
+        Public Overridable Sub _Cut(ByVal where As Primitives.CircuitOM)
             Me._check_undo()
 
             Dim _index As Integer = Me._index_of(where)
@@ -228,7 +228,7 @@ Namespace Layouts
             End If
 
         End Sub
-        Public Overrides Sub _Cut(ByVal where As Primitives.CircuitOM, ByVal _index As UInteger)
+        Public Overridable Sub _Cut(ByVal where As Primitives.CircuitOM, ByVal _index As UInteger)
             Me._check_undo()
 
             MyBase._Cut(where, _index)
@@ -249,7 +249,7 @@ Namespace Layouts
         ''' Copies only into an empty slot. An occupied slot is left as is, with no undo entry and
         ''' no padding change.
         ''' </summary>
-        Public Overrides Sub _AddCopy(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger) Implements Primitives.LayoutOM._AddCopy
+        Public Overridable Sub _AddCopy(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger) Implements Primitives.LayoutOM._AddCopy
             If (Me.Atoms(idx) Is Nothing) Then
                 Me._check_undo()
                 MyBase._AddCopy(where, idx)
@@ -313,16 +313,6 @@ Namespace Layouts
                         _parent.AfterModification()
                     End If
                 End If
-            End If
-
-        End Sub
-        Public Overrides Sub CableSymbolization(Optional redraw As Boolean = True)
-            If (Not Me.Copying) Then
-                ' The base runs without a redraw, and a single Update follows after the group has
-                ' been told about the cable change.
-                MyBase.CableSymbolization(False)
-                If (Not Me.Group Is Nothing) Then Me.Group._db_cable_change(Me)
-                Me.Update()
             End If
 
         End Sub

@@ -102,7 +102,8 @@ Namespace Layouts
 
 
         Partial Class _conductor_padding_action
-            Implements BaseUndoAction
+            Private _supply As CircuitOM
+            Private _index As UInteger
 
             Public Sub New(conductor_padding As gPoint, _
                            supply As CircuitOM, _
@@ -113,6 +114,12 @@ Namespace Layouts
                 Me._supply = supply
                 Me._circuit = circuit
                 Me._index = index
+                ' Undo and redo both swap the stored padding with the current one.
+                _undo = Function()
+                            _perform()
+                            Return True
+                        End Function
+                _redo = _undo
             End Sub
 
             ''' <summary>
@@ -120,7 +127,7 @@ Namespace Layouts
             ''' serves as both undo and redo. Both values are cloned so later edits do not alias the
             ''' stored point. A Nothing padding is stored and restored as Nothing.
             ''' </summary>
-            Public Sub _perform() Implements BaseUndoAction._perform
+            Public Sub _perform()
                 Dim _padding As gPoint = Me._conductor_padding
                 Dim _current As gPoint = _circuit.ConductorPadding( _
                     _supply, _index)

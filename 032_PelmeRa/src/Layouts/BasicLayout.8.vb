@@ -42,7 +42,7 @@ Namespace Layouts
         ''' </summary>
         Public Sub Layout(x As Double, y As Double) Implements LayoutOM.Layout
             Dim _p = New gPoint(x, y)
-            For Each _circuit In Atoms.Where(Function(_c) Not TypeOf (_c) Is SwitchBoardOM AndAlso (TryCast(_c, LayoutOM) Is Nothing OrElse Not TryCast(_c, LayoutOM).Untethered))
+            For Each _circuit As CircuitOM In Atoms.Where(Function(_c) Not TypeOf (_c) Is SwitchBoardOM AndAlso (TryCast(_c, LayoutOM) Is Nothing OrElse Not TryCast(_c, LayoutOM).Untethered))
                 _layout_internal(_circuit, _p)
             Next
             For Each lm As LayoutOM In ManagedSwitchboards
@@ -50,13 +50,13 @@ Namespace Layouts
                     _layout_internal(CType(lm, CircuitOM), _p)
                 End If
             Next
-            If Not Functions.SkipRaiseDrawConductor Then
+            If Not ElectricalOMCommon.Functions.SkipRaiseDrawConductor Then
                 _draw_conductors_switchboards_alt()
             End If
         End Sub
         Public Sub QuickLayout(x As Double, y As Double) Implements LayoutOM.QuickLayout
             Dim _p = New gPoint(x, y)
-            For Each _circuit In Atoms.Where(Function(_c) Not TypeOf (_c) Is SwitchBoardOM AndAlso (TryCast(_c, LayoutOM) Is Nothing OrElse Not TryCast(_c, LayoutOM).Untethered))
+            For Each _circuit As CircuitOM In Atoms.Where(Function(_c) Not TypeOf (_c) Is SwitchBoardOM AndAlso (TryCast(_c, LayoutOM) Is Nothing OrElse Not TryCast(_c, LayoutOM).Untethered))
                 _quick_layout_internal(_circuit, _p)
             Next
             For Each lm As LayoutOM In ManagedSwitchboards
@@ -140,12 +140,12 @@ Namespace Layouts
         ''' The base slot and the switchboard slot at the same index are collapsed together so both
         ''' containers stay aligned.
         ''' </summary>
-        Public Overrides Sub Collapse(idx As UInteger) Implements LayoutOM.Collapse, LayerOM.Collapse, Primitives.GroupOM.Collapse
+        Public Overrides Sub Collapse(idx As UInteger) Implements LayoutOM.Collapse, Primitives.GroupOM.Collapse
 
             MyBase.Collapse(idx)
             CollapseSwitchboard(idx)
         End Sub
-        Public Overrides Sub Expand(idx As UInteger) Implements LayoutOM.Expand, LayerOM.Expand, Primitives.GroupOM.Expand
+        Public Overrides Sub Expand(idx As UInteger) Implements LayoutOM.Expand, Primitives.GroupOM.Expand
 
             MyBase.Expand(idx)
             ExpandSwitchboard(idx)

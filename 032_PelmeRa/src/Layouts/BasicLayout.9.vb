@@ -84,7 +84,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         Dim childSwitchboards As New List(Of CircuitOM)
         Dim childNodeMap As New Dictionary(Of CircuitOM, TreeNode)
         For Each child As TreeNode In node.Nodes
-            Dim sp As spare = TryCast(child, spare)
+            Dim sp As ElectricalOMCommon.spare = TryCast(child, ElectricalOMCommon.spare)
             If sp IsNot Nothing Then
                 'Check if it is an occupied circuit for a switchboard
                 Dim sw = TryCast(sp.Switchboard, SwitchBoardOM)
@@ -262,7 +262,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
 
         '' USER CUSTOM LAYOUT FIGURES
         Dim custom_layout_figures As New List(Of vdFigure)
-        Dim c_fig = TryCast(layout.Internal, CustomFigure)
+        Dim c_fig = TryCast(layout.Internal, VDFTypes.CustomFigure)
         If Not c_fig Is Nothing AndAlso Not c_fig._user_group Is Nothing Then
             For Each cfig As vdFigure In c_fig._user_group
                 If Not cfig Is Nothing AndAlso Not cfig.Deleted Then
@@ -374,7 +374,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
                     End If
                     If childSwitchboards.Contains(r) Then
                         For j As Integer = 0 To jumping - 1
-                            Dim sp As New spare
+                            Dim sp As New ElectricalOMCommon.spare
                             sp.Color = If(small3ph, node.Color, colors((i + j) Mod 3))
                             sp.OccupiedBySwitchboard = True
                             sp.Switchboard = r
@@ -389,7 +389,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
                     End If
                     i += jumping
                 Else
-                    Dim sp As New spare
+                    Dim sp As New ElectricalOMCommon.spare
                     sp.Color = If(small3ph, node.Color, colors(i Mod 3))
                     node.Nodes.InsertWithCircuit(counter, sp)
 
@@ -661,7 +661,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         Next
 
         'Add custom layout figures
-        Dim cfigdist = TryCast(Distribution.Internal, CustomFigure)
+        Dim cfigdist = TryCast(Distribution.Internal, VDFTypes.CustomFigure)
         If Not cfigdist Is Nothing AndAlso custom_layout_figures.Count > 0 Then
             cfigdist._check_undo()
 
@@ -691,7 +691,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
             Else
                 'handles switchboard converting to distribution
                 For Each child As TreeNode In node.Nodes
-                    Dim sp = TryCast(child, spare)
+                    Dim sp = TryCast(child, ElectricalOMCommon.spare)
                     If Not sp Is Nothing AndAlso sp.OccupiedBySwitchboard Then
                         element._set_node_text(sp, False)
                     End If

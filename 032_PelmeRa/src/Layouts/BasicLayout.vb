@@ -26,7 +26,7 @@ Namespace Layouts
 	    Private _obtaining_all_dbs_for_supply_side_padding As Boolean
 	    Private _pad_for_copy As gPoint
 	    Private _prelayout_handler_after As _Layout
-	    Private _presentation_layer As vdLayer
+	    Private _presentation_layer As MiviTro.Professional.vdPrimaries.vdLayer
 	    Protected _presentation_mode As Boolean
 	    Protected _straight_layout As Boolean
 	    Private _TransparentMode As Boolean

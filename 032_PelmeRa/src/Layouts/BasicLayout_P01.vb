@@ -30,7 +30,7 @@ Namespace Layouts
         Inherits BasicGroup(Of SourceType)
         Implements PrimitivesOM.LayoutOM
 
-        Private Function __retrieve_number_of_modules(_side As FeederSide) As UInt32 Implements PrimitivesOM.LayoutOM._retrieve_number_of_modules
+        Private Function __retrieve_number_of_modules(Optional _side As FeederSide = FeederSide.One) As UInt32
             Return _retrieve_number_of_modules(_side)
         End Function
 
@@ -117,7 +117,7 @@ Namespace Layouts
         ''' <param name="where">Atom to be cut from layout.</param>
         ''' <remarks>Regrows the layout, runs the layout or calls HandleAdjustment at the end of the procedure.
         ''' </remarks>
-        Public Overrides Sub CutInternal(ByVal where As PrimitivesOM.CircuitOM) Implements Primitives.LayoutOM.CutInternal
+        Public Overridable Sub CutInternal(ByVal where As PrimitivesOM.CircuitOM) Implements Primitives.LayoutOM.CutInternal
             _check_undo()
             ' Index and side are taken before the base cut, while the atom is still in its
             ' list. Unlike _Remove, the regrow here is not suppressed for Small3ph during an
@@ -145,7 +145,7 @@ Namespace Layouts
         ''' <param name="_index">Index of the element to be cut.</param>
         ''' <remarks>Regrows the layout, runs the layout or calls HandleAdjustment at the end of the procedure.
         ''' </remarks>
-        Public Overrides Sub CutInternal(ByVal where As PrimitivesOM.CircuitOM, ByVal _index As UInt32) Implements Primitives.LayoutOM.CutInternal
+        Public Overridable Sub CutInternal(ByVal where As PrimitivesOM.CircuitOM, ByVal _index As UInt32) Implements Primitives.LayoutOM.CutInternal
             _check_undo()
             MyBase.CutInternal(where, _index)
             ' The side comes from the caller's index, so the index must be the one the atom

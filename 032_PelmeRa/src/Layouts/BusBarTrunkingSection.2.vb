@@ -289,12 +289,12 @@ Namespace Layouts
         End Sub
 #End Region
 
-        Protected Overrides Sub _do_the_add_switchboard(_switchboard As SwitchBoardOM, _index As UInt32)
+        Protected Overridable Sub _do_the_add_switchboard(_switchboard As SwitchBoardOM, _index As UInt32)
             ' Always installs at supply index 0, whatever slot index is passed in.
             _switchboard.InstallPowerSupplyAt(Me, 0UI, Me._obtain_root_container(), _switchboard.FormerIndexFromSupply)
         End Sub
 
-        Protected Overrides Sub _added_post_op_finally(node As ElectricalOMCommon.Tree.TreeNode)
+        Protected Overridable Sub _added_post_op_finally(node As ElectricalOMCommon.Tree.TreeNode)
             If Not Copying Then
                 Dim _section = TryCast(node.ExtendedTag, BusBarTrunkingSectionOM)
                 ' Child sections inherit this section's ForceSideTwo unless a copy is being made,

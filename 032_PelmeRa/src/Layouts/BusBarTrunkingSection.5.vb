@@ -230,7 +230,7 @@ Namespace Layouts
         ''' {label, enabled}, and each starts disabled. The available list comes from the effective
         ''' group but is compared with this section's orientation.
         ''' </summary>
-        Public Sub _available_orientations(ByVal _functions As List(Of Array)) Implements BusBarTrunkingSectionOM._available_orientations, Primitives.BusBarTrunkingSectionOM._available_orientations
+        Public Sub _available_orientations(ByVal _functions As List(Of Array)) Implements Primitives.BusBarTrunkingSectionOM._available_orientations
 
             Dim _rotate_left As Object() = {"Rotate left", False}
             Dim _rotate_right As Object() = {"Rotate right", False}

@@ -715,7 +715,7 @@ Namespace Layouts
         End Function
 
         Function _trunks_available_with_considering_circuits_interface() As _
-          List(Of TrunkOrientation) Implements BusBarTrunkingSectionOM._trunks_available_with_considering_circuits
+          List(Of TrunkOrientation)
 
             Return _trunks_available_with_considering_circuits()
         End Function
@@ -838,7 +838,7 @@ Namespace Layouts
         ''' <summary>
         ''' Sections skip the base reset handling.
         ''' </summary>
-        Public Overrides Sub ResetConnectionsHandler(u As UInteger, obj As CircuitOM, _container As BasicContainer(Of CircuitOM))
+        Public Overridable Overloads Sub ResetConnectionsHandler(u As UInteger, obj As CircuitOM, _container As BasicContainer(Of CircuitOM))
             If Not TypeOf obj Is BusBarTrunkingSectionOM Then
                 _check_undo()
                 MyBase.ResetConnectionsHandler(u, obj, _container)

@@ -26,7 +26,7 @@ Partial Public Class BusBarTrunkingSection(Of SourceType As {FeederOM, Class, Ne
         End Set
     End Property
 
-    Public Property TentativeTrunkDependents As vdGroup Implements Primitives.TrunkingOM.TentativeTrunkDependents
+    Public Property TentativeTrunkDependents As vdGroup Implements TrunkingLayout.TentativeTrunkDependents, Primitives.TrunkingOM.TentativeTrunkDependents
         Get
             Return _tentative_trunk_dependents
         End Get

@@ -12,7 +12,7 @@ Imports MiviTro.Render
 Namespace Layouts
 Partial Public Class BusBarTrunkingSection(Of SourceType As {FeederOM, Class, New}, ContainerType As {BasicContainer(Of CircuitOM), _ContainerPair, New})
 
-    Public Overrides Function _condition_for_clear_way(_kc As CircuitOM) As Boolean Implements TrunkingLayout._condition_for_clear_way
+    Public Overrides Function _condition_for_clear_way(_kc As CircuitOM) As Boolean
         ' Only trunk sections clear the way.
         If TypeOf (_kc) Is BusBarTrunkingSectionOM Then Return True
         Return False

@@ -152,7 +152,7 @@ Namespace Layouts
             Return TrunkingHelpers._orientation_to_trunk_orientation(Me.Orientation)
         End Function
 
-        Public Sub _place_existing_trunk_tentatively(_gp As gPoint) Implements Primitives.TrunkingLayout._place_existing_trunk_tentatively
+        Public Sub _place_existing_trunk_tentatively(_gp As gPoint) Implements Primitives.TrunkingLayout._place_existing_trunk_tentatively, Primitives.BusBarTrunkingSystemOM._place_existing_trunk_tentatively
             Me._check_undo()
 
             Dim _v = Me._trunks_available()

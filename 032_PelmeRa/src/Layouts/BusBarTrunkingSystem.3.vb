@@ -55,7 +55,7 @@ Namespace Layouts
         ''' Starts from all four directions and removes only the one opposing this layout's
         ''' orientation.
         ''' </summary>
-        Public Function _trunks_available_from_orientation() As List(Of TrunkOrientation) Implements TrunkingOM._trunks_available_from_orientation
+        Public Function _trunks_available_from_orientation() As List(Of TrunkOrientation)
 
             Dim returnList = New List(Of TrunkOrientation)
             returnList.Add(TrunkOrientation.LeftToRight)
@@ -102,53 +102,6 @@ Namespace Layouts
             Return Nothing
         End Function
 
-        ''' <summary>
-        ''' Adds a section straight away in the default free orientation, without a pending preview.
-        ''' This differs from _finalize_extension, which needs a preview to be in place.
-        ''' </summary>
-        Public Sub _finalize_extension_alt(Optional ByVal _section As CircuitOM = Nothing, Optional ByRef created_section_treenode As db = Nothing) Implements BusBarTrunkingSystemOM._finalize_extension_alt
-
-            Dim tentative_section As CircuitOM
-            Dim trunk_addition_node As db
-            Dim tentative_section_transform As Matrix
-            Dim added_section As BusBarTrunkingSectionOM
-            Dim tentative_section_orientation As TrunkOrientation
-
-            If (_section Is Nothing) Then
-
-                tentative_section = _create_section()
-
-                tentative_section_transform = Matrix.Identity.Clone()
-
-                trunk_addition_node = Me._prepare_new_section_node()
-
-                _join_section_with_circuit(tentative_section, trunk_addition_node)
-
-                tentative_section.AddFigure()
-
-            Else
-
-                trunk_addition_node = Me._obtain_root_container()._schematics_control._copy_treenode(_section.TreeNode)
-                tentative_section = trunk_addition_node.Tag
-                tentative_section_transform = tentative_section.Internal.ECSMatrix.GetInvertion()
-
-            End If
-
-            added_section = tentative_section
-
-            ' The direct path has no preview. The section's own ECS is cancelled first, then the
-            ' layout's ECS and the matrix for the default free orientation are applied.
-            tentative_section.Reorientate(tentative_section_transform * Me.Internal.ECSMatrix * _obtain_trunking_orientation_for_direct_insertion(tentative_section_orientation), True, True, True)
-
-            added_section.TrunkOrientation = tentative_section_orientation
-            added_section.OriginalTrunkOrientation = tentative_section_orientation
-
-            Me.TreeNode.Nodes.Add(trunk_addition_node)
-
-            ' Gives the caller the node that was just added to this layout's tree.
-            created_section_treenode = trunk_addition_node
-
-        End Sub
 
 #End Region
 

@@ -189,7 +189,7 @@ Namespace Layouts
             End Set
         End Property
 
-        Public Property TentativeTrunkDependents As vdPrimaries.vdGroup Implements BusBarTrunkingSystemOM.TentativeTrunkDependents, Primitives.TrunkingOM.TentativeTrunkDependents
+        Public Property TentativeTrunkDependents As vdPrimaries.vdGroup Implements TrunkingLayout.TentativeTrunkDependents, Primitives.TrunkingOM.TentativeTrunkDependents
             Get
                 Return _tentative_trunk_dependents
             End Get
@@ -199,7 +199,7 @@ Namespace Layouts
         End Property
 
 
-        Public Sub _place_new_trunk_tentatively(_gp As gPoint) Implements Primitives.TrunkingLayout._place_new_trunk_tentatively
+        Public Sub _place_new_trunk_tentatively(_gp As gPoint) Implements Primitives.TrunkingLayout._place_new_trunk_tentatively, Primitives.BusBarTrunkingSystemOM._place_new_trunk_tentatively
             Dim trunks_available As List(Of TrunkOrientation)
 
             _check_undo()
@@ -281,7 +281,7 @@ Namespace Layouts
         End Sub
 
 
-        Public Overrides Sub ResetConnectionsHandler(ByVal u As UInteger, ByVal obj As Primitives.CircuitOM, ByVal _container As Groups.BasicContainer(Of Primitives.CircuitOM))
+        Public Overridable Overloads Sub ResetConnectionsHandler(ByVal u As UInteger, ByVal obj As Primitives.CircuitOM, ByVal _container As Groups.BasicContainer(Of Primitives.CircuitOM))
             'Do nothing
         End Sub
 

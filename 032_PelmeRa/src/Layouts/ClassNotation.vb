@@ -16,7 +16,7 @@ Namespace Layouts
     ''' public parameterless constructor.
     ''' </summary>
     <Serializable()> Partial Public Class ClosedSourceToGroupPair(Of ContainerType As {BasicContainer(Of CircuitOM), _ContainerPair, New})
-        Inherits ExtendedSourceToGroupPair(Of FeederPair, ContainerType)
+        Inherits ExtendedSourceToGroupPair(Of Elements.FeederPair, ContainerType)
 
 
 #Region "Serialization"
@@ -73,7 +73,7 @@ Namespace Layouts
 
 #Region " Change External Device Label Orientation"
 
-        Public Overrides Sub ChangeExternalDeviceLabelOrientationAt(_grip_selection() As Object)
+        Public Overrides Sub ChangeExternalDeviceLabelOrientationAt(ParamArray _grip_selection() As Object)
 
             If Me.IsHVSide(_grip_selection) Then
 

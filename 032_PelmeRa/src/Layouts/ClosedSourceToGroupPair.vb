@@ -10,7 +10,7 @@ Namespace Layouts
 ''' </summary>
 
 Partial Public Class ClosedSourceToGroupPair(Of ContainerType As {BasicContainer(Of Primitives.CircuitOM), Groups._ContainerPair, New})
-    Inherits ExtendedSourceToGroupPair(Of FeederPair, ContainerType)
+    Inherits ExtendedSourceToGroupPair(Of Elements.FeederPair, ContainerType)
 
 
     '************************************* Costructors *************************************************

@@ -17,7 +17,7 @@ Namespace Layouts
         ''' the new symbol in _tmp_device_symbol_for_propery. With no lindex it is placed by
         ''' InstallGEMCReader, otherwise at a position inside the feeder.
         ''' </summary>
-        Public Sub _install_protective_device_gemcreader(ByVal node As ElectricalOMCommon.element, ByVal index As Integer, ByVal side As VDFTypes.FeederSide, _offset As Integer, Optional lindex As Object = Nothing, Optional _label_properties As VDFTypes.LabelProperties = Nothing)
+        Public Overloads Sub _install_protective_device_gemcreader(ByVal node As ElectricalOMCommon.element, ByVal index As Integer, ByVal side As VDFTypes.FeederSide, _offset As Integer, Optional lindex As Object = Nothing, Optional _label_properties As VDFTypes.LabelProperties = Nothing)
             If node.GEMCReader IsNot Nothing Then
                 If node.GEMCReader.ShowOnSchematics Then
                     Dim gEMCReader As New VDFTypes.GEMCReader("_modbus_reader", node.GEMCReader.LabelOnSchematics)

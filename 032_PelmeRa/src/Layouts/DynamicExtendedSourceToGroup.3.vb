@@ -214,7 +214,7 @@ Namespace Layouts
                 _shift_down()
             End If
         End Sub
-        Public Overridable Function _find_real_index_from_node_index_internal(ByVal node As ElectricalOMCommon.Tree.TreeNode, ByVal parent As ElectricalOMCommon.Tree.TreeNode) As UInteger Implements Primitives.GroupOM._find_real_index_from_node_index_internal
+        Public Overridable Function _find_real_index_from_node_index_internal(ByVal node As ElectricalOMCommon.Tree.TreeNode, ByVal parent As ElectricalOMCommon.Tree.TreeNode) As UInteger
             Return MyBase._find_real_index_from_node_index(node, parent)
         End Function
         Public Overrides Sub _create_position_for_switchboard(ByRef _index As Integer, _switchboard As SwitchBoardOM) Implements Primitives.GroupOM._create_position_for_switchboard

@@ -71,7 +71,7 @@ Partial Public Class DynamicExtendedSourceToGroup(Of SourceType As {Class, New, 
                             ' its switchboard.
                             Dim index As Integer =
                             If(t.isOpenTie,
-                            DirectCast(DirectCast(t, spare).Switchboard, SwitchBoardOM).FromIndex,
+                            DirectCast(DirectCast(t, ElectricalOMCommon.spare).Switchboard, SwitchBoardOM).FromIndex,
                             _index_of(TryCast(t.ExtendedTag, CircuitOM)))
                             If index >= 0 Then
                                 If index < current Then
@@ -87,7 +87,7 @@ Partial Public Class DynamicExtendedSourceToGroup(Of SourceType As {Class, New, 
                 If __t IsNot Nothing Then
                     Dim _tindex As Integer = -1
                     If __t.isOpenTie Then
-                        _tindex = DirectCast(DirectCast(__t, spare).Switchboard, SwitchBoardOM).FromIndex
+                        _tindex = DirectCast(DirectCast(__t, ElectricalOMCommon.spare).Switchboard, SwitchBoardOM).FromIndex
                     End If
                     Dim _src As Object, _de As Object, __selected As Object, __moving As Object, __up As BasicContainer(Of CircuitOM), __dw As BasicContainer(Of CircuitOM), __rest As BasicContainer(Of CircuitOM)
                     _pre_shift_op(_src, _de, __selected, __moving, __up, __dw, __rest)

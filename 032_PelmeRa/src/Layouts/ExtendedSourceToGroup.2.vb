@@ -17,7 +17,7 @@ Namespace Layouts
     ''' extensions.
     ''' </summary>
     
-    Partial Public Class ExtendedSourceToGroup(Of SourceType As {Class, FeederOM, New}, ContainerType As {Class, New, BasicContainer(Of CircuitOM)})
+    Partial Public Class ExtendedSourceToGroup(Of SourceType As {Class, FeederOM, New}, ContainerType As {New, BasicContainer(Of CircuitOM)})
         Inherits SourceToGroup(Of SourceType, ContainerType)
         Implements ExtendableOM
 

@@ -350,7 +350,7 @@ Namespace Layouts
             Next
         End Sub
 
-        Protected Sub _layout_final_circuits(ByVal _atoms As Groups.BasicContainer(Of Primitives.CircuitOM), ByVal _switchboards As Groups.BasicContainer(Of Primitives.CircuitOM),
+        Protected Overloads Sub _layout_final_circuits(ByVal _atoms As Groups.BasicContainer(Of Primitives.CircuitOM), ByVal _switchboards As Groups.BasicContainer(Of Primitives.CircuitOM),
                                              ByVal _side As VDFTypes.FeederSide,
                                              ByVal _playout_final_circuits As Action(Of Groups.BasicContainer(Of Primitives.CircuitOM), Object, Double, Double, Geometry.Box),
                                              ByVal _palign_final_circuits As _align_final_circuits_delegate,

@@ -544,7 +544,7 @@ Namespace Layouts
             ' Functions.SkipExtensionForImportSpeed is shared state. It is saved here, set for
             ' each kind below, and put back at the end, so nested adds see the value chosen for
             ' their own kind.
-            Dim _old_value As Boolean = Functions.SkipExtensionForImportSpeed
+            Dim _old_value As Boolean = ElectricalOMCommon.Functions.SkipExtensionForImportSpeed
             If _kind.CompareTo("DistributionBoard") = 0 Then
                 Dim _db As DistributionBoard = node
                 If _db.isSplitDB Then
@@ -552,22 +552,22 @@ Namespace Layouts
                     ' switchboard and its kind is above zero. Otherwise the flag keeps the
                     ' caller's value.
                     If Not DirectCast(Me.TreeNode, ElectricalOMCommon.db).isSwitchboard AndAlso DirectCast(Me.TreeNode, ElectricalOMCommon.db).kind > 0 Then
-                        Functions.SkipExtensionForImportSpeed = True
+                        ElectricalOMCommon.Functions.SkipExtensionForImportSpeed = True
                     End If
                     Call Me._add_extension_board_node(node)
                 ElseIf _is_junction_box(_db) Then
-                    Functions.SkipExtensionForImportSpeed = True
+                    ElectricalOMCommon.Functions.SkipExtensionForImportSpeed = True
                     Call Me._add_junctionbox_node(node)
                 ElseIf _is_transformer(_db) Then
-                    Functions.SkipExtensionForImportSpeed = True
+                    ElectricalOMCommon.Functions.SkipExtensionForImportSpeed = True
                     Call Me._add_transformer_node(node)
                 ElseIf _is_motor_starter(_db) Then
                     ' Motor starters clear the skip flag instead of setting it, unlike the other
                     ' switchboard kinds.
-                    Functions.SkipExtensionForImportSpeed = False
+                    ElectricalOMCommon.Functions.SkipExtensionForImportSpeed = False
                     Call Me._add_motor_starter_node(node)
                 ElseIf _is_ups(_db) Then
-                    Functions.SkipExtensionForImportSpeed = True
+                    ElectricalOMCommon.Functions.SkipExtensionForImportSpeed = True
                     Call Me._add_UPS_node(node)
                 Else ' add(final circuit)
                     Call MyBase._AddNode(node)
@@ -575,13 +575,13 @@ Namespace Layouts
             Else
                 Dim _element As element = TryCast(node, element)
                 If _element IsNot Nothing AndAlso _element.Floating Then
-                    Functions.SkipExtensionForImportSpeed = True
+                    ElectricalOMCommon.Functions.SkipExtensionForImportSpeed = True
                     Call Me._add_floading_circuit_node(node)
                 Else
                     Call MyBase._AddNode(node)
                 End If
             End If
-            Functions.SkipExtensionForImportSpeed = _old_value
+            ElectricalOMCommon.Functions.SkipExtensionForImportSpeed = _old_value
         End Sub
         ''' <summary>
         ''' The extension slot is detached before the base removal, while the index still matches

@@ -1667,7 +1667,7 @@ Namespace Layouts
 
         End Sub
 
-        Protected Overrides Sub _added_post_op_finally(ByVal node As ElectricalOMCommon.Tree.TreeNode)
+        Protected Overridable Sub _added_post_op_finally(ByVal node As ElectricalOMCommon.Tree.TreeNode)
 
             ' Pasted copies are left as they come. _check_for_treatment_following_paste deals with
             ' them.
@@ -1793,7 +1793,7 @@ Namespace Layouts
 
         End Sub
 
-        Public Overrides Sub _update_spare_label(ByVal _circuit As CircuitOM)
+        Public Overridable Overloads Sub _update_spare_label(ByVal _circuit As CircuitOM)
             MyBase._update_spare_label(_circuit)
             If NumberOfLevels <= 0 Then Exit Sub
             Dim _index As Integer = _index_of(_circuit)
@@ -1865,7 +1865,7 @@ Namespace Layouts
 
 #Region " Override for layout schedule when _that index becomes a leveled object "
 
-        Protected Overrides Sub _do_layout_for_spare(ByVal _index As Integer)
+        Protected Overridable Sub _do_layout_for_spare(ByVal _index As Integer)
             If NumberOfLevels > 0 Then
                 ' -1 means no spare slot, so nothing moves.
                 If Not _index = -1 Then

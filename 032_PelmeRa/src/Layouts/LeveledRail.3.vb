@@ -17,7 +17,7 @@ Namespace Layouts
 	''' </summary>
 	
 	Partial Public Class LeveledRail(Of ContainerType As {BasicContainer(Of CircuitOM), New})
-		Inherits ExtendedSourceToGroup(Of LeveledFeeder, ContainerType)
+		Inherits ExtendedSourceToGroup(Of Elements.LeveledFeeder, ContainerType)
 		Implements System.Runtime.Serialization.ISerializable, Primitives.LeveledOM
 
 
@@ -263,7 +263,7 @@ Namespace Layouts
 			MyBase._put_into_presentation_mode()
 		End Sub
 
-		Protected Overrides Sub _post_update_spare_label()
+		Protected Overridable Sub _post_update_spare_label()
 			If NumberOfLevels > 0 Then Exit Sub
 			MyBase._post_update_spare_label()
 		End Sub

@@ -12,7 +12,7 @@ Imports MiviTro.Render
 
 Namespace Layouts
 	<Serializable()> Partial Public Class LeveledRail(Of ContainerType As {New, BasicContainer(Of CircuitOM)})
-		Inherits ExtendedSourceToGroup(Of LeveledFeeder, ContainerType)
+		Inherits ExtendedSourceToGroup(Of Elements.LeveledFeeder, ContainerType)
 		Implements LeveledOM
 
 		' Primitives
@@ -359,7 +359,7 @@ Namespace Layouts
 		  _side As FeederSide, _
 		  _way As gPoint, _
 		  _terminal As gPoint, _
-		  _group As CircuitOM) Implements LeveledOM._place_distribution_circuit_internal
+		  _group As CircuitOM)
 			_place_distribution_circuit_internal(_supply, _side, _way, _terminal, _group)
 		End Sub
 

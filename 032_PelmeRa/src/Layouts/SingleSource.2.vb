@@ -52,7 +52,7 @@ Namespace Layouts
                 Me._receiving_layout = value
             End Set
         End Property
-        Default Public Overrides Property Origin(Optional ByVal _cond As Boolean = False) As MiviTro.Geometry.gPoint
+        Public Overrides Property Origin(Optional ByVal _cond As Boolean = False) As MiviTro.Geometry.gPoint
             Get
                 ' The _cond argument is ignored, and the base is always read with False.
                 Return MyBase.Origin(False)
@@ -108,24 +108,6 @@ Namespace Layouts
             ' The element is updated after its figures are transformed.
             MyBase.ReorientateFigures(M, reappply_receiver)
             Me.Update()
-        End Sub
-        Public Overrides Sub InstallDeviceAt(ByVal device As VDFTypes.ProtectiveDevice, ByVal _grip_selection() As Object)
-            ' A selection with at least four entries and a FeederSide in slot 3 uses slots 1 to 3.
-            ' Slot 0 is ignored, and the device side is forced to FeederSide.One. Other selections
-            ' pass through unchanged.
-            If _grip_selection.Length >= 4 AndAlso TypeOf _grip_selection(3) Is VDFTypes.FeederSide Then
-                MyBase.InstallDeviceAt(device, _grip_selection(1), _grip_selection(2), _grip_selection(3), VDFTypes.FeederSide.One)
-            Else
-                MyBase.InstallDeviceAt(device, _grip_selection)
-            End If
-        End Sub
-        Public Overrides Sub InstallExternalDeviceAt(ByVal device As VDFTypes.ProtectiveDevice, ByVal _grip_selection() As Object)
-            If _grip_selection.Length >= 4 AndAlso TypeOf _grip_selection(3) Is VDFTypes.FeederSide Then
-                ' The external variant passes 0 where the internal one passes FeederSide.One.
-                MyBase.InstallExternalDeviceAt(device, _grip_selection(1), _grip_selection(2), _grip_selection(3), 0)
-            Else
-                MyBase.InstallExternalDeviceAt(device, _grip_selection)
-            End If
         End Sub
 
         Public Overrides Sub _Regrow()

@@ -49,7 +49,7 @@ Namespace Layouts
 
 
 #Region "ILayoutOM"
-        Public Property switch_board() As Object Implements Primitives.LayoutOM.switch_board, Primitives.BasicLayoutOM.switch_board, Primitives.SingleSourceOM.switch_board
+        Public Overrides Property switch_board() As Object Implements Primitives.SingleSourceOM.switch_board
             Get
                 ' With a switchboard attached, its ActiveSwitchboard is returned. Otherwise the
                 ' first atom is returned, and it need not be a switchboard.

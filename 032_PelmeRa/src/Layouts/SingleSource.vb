@@ -28,7 +28,7 @@ Namespace Layouts
         Protected _receiving_layout As Boolean
 
 #Region "context"
-        Public Function IsHiddenSupply() As Boolean Implements _exposed_PowerSource.IsHiddenSupply, Primitives.SingleSourceOM.IsHiddenSupply
+        Public Function IsHiddenSupply() As Boolean Implements Primitives.SingleSourceOM.IsHiddenSupply
             ' The supply counts as hidden when its switchboard's side B is invisible, or when the
             ' internal source is flagged as orphaned.
             Return (_switch_board IsNot Nothing AndAlso CType(_switch_board.Internal, MultiPowerSource)._side_b_visible = MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum.invisible) OrElse (Internal IsNot Nothing AndAlso CType(Internal, VDFTypes.PowerSource)._orphand_source)
@@ -55,21 +55,6 @@ Namespace Layouts
 #Region "layout"
 #End Region
 
-        Public Overrides Sub RemoveDeviceAt(_grip_selection() As Object)
-            If _grip_selection.Length >= 4 AndAlso TypeOf (_grip_selection(3)) Is VDFTypes.FeederSide Then
-                MyBase.RemoveDeviceAt(_grip_selection(1), _grip_selection(2), _grip_selection(3), VDFTypes.FeederSide.One)
-                Exit Sub
-            End If
-            MyBase.RemoveDeviceAt(_grip_selection)
-        End Sub
-        Public Overrides Sub RemoveExternalDeviceAt(_grip_selection() As Object)
-            If _grip_selection.Length >= 4 AndAlso TypeOf (_grip_selection(3)) Is VDFTypes.FeederSide Then
-                MyBase.RemoveExternalDeviceAt(_grip_selection(1), _grip_selection(2), _grip_selection(3), 0)
-                Exit Sub
-            End If
-            MyBase.RemoveExternalDeviceAt(_grip_selection)
-
-        End Sub
         ''' <summary>
         ''' Rebuilds side B in a fixed order. The connection point is read after the connections are
         ''' reset but before the old extension is removed. The external connection is then raised by
@@ -203,9 +188,9 @@ Namespace Layouts
             ' enumerating Nodes would break the loop. Each board's AutoSpareNode is cleared and
             ' its auto_node_way is reset to 0.
             For Each n As Tree.TreeNode In TreeNode.Nodes
-                If TypeOf (n) Is spare AndAlso CType(n, spare)._auto_node Then
-                    CType(CType(n, spare).Switchboard, SwitchBoardOM).AutoSpareNode = Nothing
-                    CType(CType(n, spare).Switchboard.TreeNode, element).auto_node_way = 0
+                If TypeOf (n) Is ElectricalOMCommon.spare AndAlso CType(n, ElectricalOMCommon.spare)._auto_node Then
+                    CType(CType(n, ElectricalOMCommon.spare).Switchboard, SwitchBoardOM).AutoSpareNode = Nothing
+                    CType(CType(n, ElectricalOMCommon.spare).Switchboard.TreeNode, element).auto_node_way = 0
                     to_remove.Add(n)
                 End If
             Next
@@ -246,7 +231,7 @@ Namespace Layouts
                 ' A spare is shown only for a switchboard whose tree node is not already in a tree
                 ' view.
                 If TypeOf (cp) Is SwitchBoardOM AndAlso cp IsNot Nothing AndAlso cp.TreeNode IsNot Nothing AndAlso cp.TreeNode.TreeView Is Nothing Then
-                    Dim pSpare As spare = CType(cp.TreeNode, DistributionBoard)._auto_spare_node_to_show
+                    Dim pSpare As ElectricalOMCommon.spare = CType(cp.TreeNode, DistributionBoard)._auto_spare_node_to_show
 
                     Dim swb As SwitchBoardOM = CType(cp, SwitchBoardOM).ActiveSwitchboard
                     pSpare._watt = 0

@@ -92,7 +92,7 @@ Partial Public Class SourceToGroup(Of SourceType As {Class, Primitives.FeederOM,
     ''' <summary>
     ''' Connections are not reset while copying, or while a switchboard is changing supply.
     ''' </summary>
-    Public Overrides Sub ResetConnectionsHandler(ByVal u As UInt32, ByVal obj As Primitives.CircuitOM)
+    Public Overridable Sub ResetConnectionsHandler(ByVal u As UInt32, ByVal obj As Primitives.CircuitOM)
         If Copying Then Exit Sub
         Dim SWB As Primitives.SwitchBoardOM
         SWB = TryCast(obj, Primitives.SwitchBoardOM)
@@ -106,13 +106,13 @@ Partial Public Class SourceToGroup(Of SourceType As {Class, Primitives.FeederOM,
 
 #End Region
 #Region "Container Handlers"
-    Overloads Overrides Sub Paste(ByVal who As Primitives.CircuitOM)
+    Overloads Overridable Sub Paste(ByVal who As Primitives.CircuitOM)
 
         _ReorientateDependent(who, 0)
         MyBase._Paste(who)
 
     End Sub
-    Overloads Overrides Sub Paste(ByVal who As Primitives.CircuitOM, ByVal index As UInt32)
+    Overloads Overridable Sub Paste(ByVal who As Primitives.CircuitOM, ByVal index As UInt32)
 
         _ReorientateDependent(who, 0)
         MyBase._Paste(who, index)
@@ -154,7 +154,7 @@ Partial Public Class SourceToGroup(Of SourceType As {Class, Primitives.FeederOM,
 
     End Sub
 
-    Overloads Overrides Sub Cut(ByVal where As Primitives.CircuitOM, Optional ByVal remove_devices As Boolean = True)
+    Overloads Overridable Sub Cut(ByVal where As Primitives.CircuitOM, Optional ByVal remove_devices As Boolean = True)
         Dim index As Integer = Atoms.IndexOf(where)
         Dim _phase As ElectricalOMCommon.Elements.Phase = where.Phase
         If remove_devices Then
@@ -215,7 +215,7 @@ Partial Public Class SourceToGroup(Of SourceType As {Class, Primitives.FeederOM,
     Public Overridable Sub InstallExternalDevice(ByVal device As VDF.ProtectiveDevice, ByVal _grip_selection() As Object)
         MyBase.InstallExternalDevice(device, _grip_selection(1), FeederSide.One, 0)
     End Sub
-    Public Overrides Sub _transfer_devices(ByVal _db As Primitives.GroupOM, ByVal _old_index As UInt32, ByVal _new_index As UInt32, ByVal _circuit As Primitives.CircuitOM, ByVal _placeholder As Boolean, ByVal _copy As Boolean)
+    Public Overridable Sub _transfer_devices(ByVal _db As Primitives.GroupOM, ByVal _old_index As UInt32, ByVal _new_index As UInt32, ByVal _circuit As Primitives.CircuitOM, ByVal _placeholder As Boolean, ByVal _copy As Boolean)
         Dim _i_new As UInt32
         Dim _i_old As UInt32
         _i_new = _internal_index(_new_index)

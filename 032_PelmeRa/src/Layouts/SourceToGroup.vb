@@ -66,7 +66,7 @@ Namespace Layouts
             ' Conductors are redrawn after a regrow only in manual mode.
             If Me.IsManualMode Then Me.RaiseDrawConductor()
         End Sub
-        Public Overrides Sub _Regrow()
+        Public Overridable Overloads Sub _Regrow()
 
             ' Both handlers are disabled before the regrow and re-enabled only after it, so the
             ' regrow does not trigger an update or layout on every intermediate step.
@@ -206,42 +206,42 @@ OUT:
         ''' <summary>
         ''' A resize here is always followed by a regrow.
         ''' </summary>
-        Protected Overrides Overloads Sub Resize(ByVal u As UInteger, ByVal _container As Container(Of CircuitOM))
+        Protected Overridable Overloads Sub Resize(ByVal u As UInteger, ByVal _container As Container(Of CircuitOM))
             Me.Resize(u)
             Me.Regrow()
         End Sub
-        Public Overridable Sub InstallDeviceAt(device As VDFTypes.ProtectiveDevice, _grip_selection() As Object)
+        Public Overridable Sub InstallDeviceAt(device As VDFTypes.ProtectiveDevice, ParamArray _grip_selection() As Object)
             ' Element 2 is the device index and element 1 is the circuit index.
             Dim _device_index As UInteger = _grip_selection(2)
             Dim _circuit_index As UInteger = _grip_selection(1)
 
             MyBase.InstallDeviceAt(device, _circuit_index, _device_index)
         End Sub
-        Public Overridable Sub InstallExternalDeviceAt(device As VDFTypes.ProtectiveDevice, _grip_selection() As Object)
+        Public Overridable Sub InstallExternalDeviceAt(device As VDFTypes.ProtectiveDevice, ParamArray _grip_selection() As Object)
             Dim _device_index As UInteger = _grip_selection(2)
             Dim _circuit_index As UInteger = _grip_selection(1)
 
             MyBase.InstallExternalDeviceAt(device, _circuit_index, _device_index)
         End Sub
-        Public Overridable Sub RemoveDeviceAt(_grip_selection() As Object)
+        Public Overridable Sub RemoveDeviceAt(ParamArray _grip_selection() As Object)
             Dim _device_index As UInteger = _grip_selection(2)
             Dim _circuit_index As UInteger = _grip_selection(1)
 
             MyBase.RemoveDeviceAt(_circuit_index, _device_index)
         End Sub
-        Public Overridable Sub RemoveExternalDeviceAt(_grip_selection() As Object)
+        Public Overridable Sub RemoveExternalDeviceAt(ParamArray _grip_selection() As Object)
             Dim _device_index As UInteger = _grip_selection(2)
             Dim _circuit_index As UInteger = _grip_selection(1)
 
             MyBase.RemoveExternalDeviceAt(_circuit_index, _device_index)
         End Sub
-        Public Overridable Sub ChangeDeviceLabelOrientationAt(_grip_selection() As Object)
+        Public Overridable Sub ChangeDeviceLabelOrientationAt(ParamArray _grip_selection() As Object)
             Dim _device_index As UInteger = _grip_selection(2)
             Dim _circuit_index As UInteger = _grip_selection(1)
 
             MyBase.ChangeDeviceLabelOrientationAt(_circuit_index, _device_index)
         End Sub
-        Public Overridable Sub ChangeExternalDeviceLabelOrientationAt(_grip_selection() As Object)
+        Public Overridable Sub ChangeExternalDeviceLabelOrientationAt(ParamArray _grip_selection() As Object)
             Dim _device_index As UInteger = _grip_selection(2)
             Dim _circuit_index As UInteger = _grip_selection(1)
 
@@ -260,14 +260,14 @@ OUT:
         Public Overrides Sub _install_protective_device_gemcreader(node As ElectricalOMCommon.element, index As Integer, Optional lindex As Object = Nothing, Optional ByVal _label_properties As VDFTypes.LabelProperties = Nothing)
             Me._install_protective_device_gemcreader(node, index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
-        Protected Overrides Sub _remove_protective_device_cpd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
+        Protected Overridable Sub _remove_protective_device_cpd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
             Me._remove_protective_device_cpd(index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
 
-        Protected Overrides Sub _remove_protective_device_rcd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
+        Protected Overridable Sub _remove_protective_device_rcd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
             Me._remove_protective_device_rcd(index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
-        Protected Overrides Sub _remove_protective_device_gemcreader(index As Integer, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
+        Protected Overridable Sub _remove_protective_device_gemcreader(index As Integer, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
             Me._remove_protective_device_gemcreader(index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
 #End Region
@@ -284,7 +284,7 @@ OUT:
 
             Me._pdraw_conductors_groups_auto_mode(Me, _managed_dbs, _pairs, Me.pX, Me.pY, Me.switchboards_pX, Me.switchboards_pY)
         End Sub
-        Public Overrides Sub LayoutDistributionCircuit(circuit As CircuitOM, index As UInteger)
+        Public Overridable Overloads Sub LayoutDistributionCircuit(circuit As CircuitOM, index As UInteger)
             Dim _pairs As List(Of Algo.Triplet)
             Dim _managed_dbs As IEnumerable(Of CircuitOM) = Me._obtain_managed_dbs(_pairs, VDFTypes.FeederSide.One, False)
 

@@ -39,7 +39,7 @@ Namespace Layouts
                 Return Atoms.Item(idx)
             End Get
         End Property
-        Public Overrides Sub ResetConnectionsHandler(ByVal u As UInteger, ByVal obj As PelmeRa.Primitives.CircuitOM, _container As Groups.BasicContainer(Of PelmeRa.Primitives.CircuitOM))
+        Public Overridable Sub ResetConnectionsHandler(ByVal u As UInteger, ByVal obj As PelmeRa.Primitives.CircuitOM, _container As Groups.BasicContainer(Of PelmeRa.Primitives.CircuitOM))
             ' _container must be one of this layout's groups. IndexOf gives -1 otherwise, and
             ' converting that to UInteger throws an OverflowException.
             Dim _containerN As ContainerN(Of CircuitOM, ContainerType) = Atoms, inner As UInteger = _containerN._containers.IndexOf(_container)
@@ -86,12 +86,12 @@ Namespace Layouts
             If remove_devices Then RemoveAllDevices(_container_index, inner, _phase)
             MyBase._Remove(where, idx, dispose)
         End Sub
-        Public Overrides Sub Cut(ByVal where As CircuitOM, Optional remove_devices As [Boolean] = True)
+        Public Overridable Sub Cut(ByVal where As CircuitOM, Optional remove_devices As [Boolean] = True)
             Dim _containerN As ContainerN(Of CircuitOM, ContainerType) = Atoms, _container As ContainerType, _container_index As UInteger, inner As UInteger, i As Integer = _containerN._index_of(where, _container, _container_index, inner), _phase As ElectricalOMCommon.Elements.Phase = where.Phase
             If remove_devices Then RemoveAllDevices(inner, _container_index, _phase)
             MyBase._Cut(where)
         End Sub
-        Protected Overrides Sub Resize(ByVal u As UInteger, ByVal _container As Groups.Container(Of PelmeRa.Primitives.CircuitOM))
+        Protected Overridable Sub Resize(ByVal u As UInteger, ByVal _container As Groups.Container(Of PelmeRa.Primitives.CircuitOM))
             Dim _containerN As ContainerN(Of CircuitOM, ContainerType) = Atoms, number_container As UInteger = _containerN._containers.IndexOf(_container)
             Internal._resize(number_container, u)
         End Sub
@@ -101,7 +101,7 @@ Namespace Layouts
         ''' <summary>
         ''' This layout adds no offset, so both offsets are the origin.
         ''' </summary>
-        Public Overrides Function _off_r(Of R As {Class, New, PelmeRa.Primitives.FeederOM}, D As {Class, PelmeRa.Primitives.CircuitOM, New})() As MiviTro.Geometry.gPoint
+        Public Overrides Function _off_r(Of R As {New, Relative}, D As {New, Cumulative})() As MiviTro.Geometry.gPoint
             Return New gPoint
         End Function
         ''' <summary>

@@ -129,7 +129,7 @@ Namespace Layouts
         ''' This method should handle the construction at the LayoutFeeder level. As opposed to FeederLayout this method doesn't automatically move the feeder in the case of an odd substation.
         ''' </summary>
         ''' <remarks>Not to be confused with the  _construct method that controls the whole schematic generation process.</remarks>
-        Public Overrides Sub _Regrow()
+        Public Overridable Sub _Regrow()
             Dim cont As ContainerN(Of CircuitOM, ContainerType) = CType(Atoms, ContainerN(Of CircuitOM, ContainerType))
             ' Each container is regrown with its own Length. Update and RaiseNeedLayout run once,
             ' after all containers are rebuilt.
@@ -182,7 +182,7 @@ Namespace Layouts
         ''' </summary>
         ''' <param name="who"></param>
         ''' <remarks></remarks>
-        Public Overrides Sub Paste(ByVal who As CircuitOM)
+        Public Overridable Sub Paste(ByVal who As CircuitOM)
             Dim b As UInteger = _first_available_index(who.Phase)
             MyBase._Paste(who, b)
         End Sub
@@ -193,7 +193,7 @@ Namespace Layouts
         ''' <param name="who"></param>
         ''' <param name="idx"></param>
         ''' <remarks></remarks>
-        Public Overrides Sub Paste(ByVal who As CircuitOM, ByVal idx As UInteger)
+        Public Overridable Sub Paste(ByVal who As CircuitOM, ByVal idx As UInteger)
             ' Dependents are laid out and the circuit is updated before the base paste places it.
             _LayoutDependents(who, idx)
             who.Update()
@@ -242,7 +242,7 @@ Namespace Layouts
             MyBase.Restore(containeridx, CUInt(cindex), FeederSide.One)
         End Sub
 
-        Public Overrides Sub Collapse(ByVal index As UInt32)
+        Public Overridable Sub Collapse(ByVal index As UInt32)
             Dim containeridx As UInteger
             Dim _cont As ContainerType
             Dim cindex As Integer = CType(Atoms, ContainerN(Of CircuitOM, ContainerType)).ContainerIndex(index, _cont, containeridx)
@@ -268,7 +268,7 @@ Namespace Layouts
             MyBase.CollapseNoLayout(containeridx, CUInt(cindex), FeederSide.One)
         End Sub
 
-        Public Overrides Sub Expand(ByVal index As UInt32)
+        Public Overridable Sub Expand(ByVal index As UInt32)
             Dim containeridx As UInteger
             Dim _cont As ContainerType
             Dim cindex As Integer = CType(Atoms, ContainerN(Of CircuitOM, ContainerType)).ContainerIndex(index, _cont, containeridx)
@@ -317,7 +317,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Protected Overrides Sub _remove_protective_device_gemcreader(ByVal index As Integer, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
+        Protected Overridable Sub _remove_protective_device_gemcreader(ByVal index As Integer, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
             Dim containeridx As Integer
             Dim _cont As ContainerType
             Dim cindex As Integer = CType(Atoms, ContainerN(Of CircuitOM, ContainerType)).ContainerIndex(CUInt(index), _cont, containeridx)
@@ -500,7 +500,7 @@ Namespace Layouts
         ''' </summary>
         ''' <param name="_from_container"></param>
         ''' <remarks></remarks>
-        Protected Overrides Sub CaptureDimensions(ByVal _from_container As BasicContainer(Of CircuitOM))
+        Protected Overridable Sub CaptureDimensions(ByVal _from_container As BasicContainer(Of CircuitOM))
             CType(Atoms, ContainerN(Of CircuitOM, ContainerType)).CaptureDimensions(CType(_from_container, ContainerN(Of CircuitOM, ContainerType)))
         End Sub
 

@@ -199,7 +199,7 @@ Namespace Layouts
 			_have_placement()
 		End Sub
 
-		Private Sub _handle_coupled_sc1(node As db, _device_type_in As String, _description_sc As String, _coupled_side As CoupledSide) Implements SwitchBoardOM._handle_coupled_sc
+		Private Sub _handle_coupled_sc1(node As db, _device_type_in As String, _description_sc As String, _coupled_side As CoupledSide)
 			_handle_coupled_incomer_sc(node, _device_type_in, _description_sc, _coupled_side)
 		End Sub
 
@@ -247,7 +247,7 @@ Namespace Layouts
 			_have_placement()
 		End Sub
 
-		Private Sub _handle_coupled_Earth1(node As db, _device_type_in As String, _description_sc As String, _coupled_side As CoupledSide) Implements SwitchBoardOM._handle_coupled_earth
+		Private Sub _handle_coupled_Earth1(node As db, _device_type_in As String, _description_sc As String, _coupled_side As CoupledSide)
 			_handle_coupled_incomer_earth(node, _device_type_in, _description_sc, _coupled_side)
 		End Sub
 

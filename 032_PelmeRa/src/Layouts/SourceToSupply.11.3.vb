@@ -35,11 +35,11 @@ Namespace Layouts
             _check_undo()
             _InstallExternalDeviceAt(device.Clone, index, lindex)
         End Sub
-        Public Overridable Sub RemoveDeviceAt(ByVal index As Integer, ByVal lindex As UInt32) Implements SwitchBoardOM.RemoveDeviceAt
+        Public Overridable Overloads Sub RemoveDeviceAt(ByVal index As Integer, ByVal lindex As UInt32) Implements SwitchBoardOM.RemoveDeviceAt
             _check_undo()
             _RemoveDeviceAt(index, lindex)
         End Sub
-        Public Overridable Sub RemoveExternalDeviceAt(ByVal index As Integer, ByVal lindex As UInt32) Implements SwitchBoardOM.RemoveExternalDeviceAt
+        Public Overridable Overloads Sub RemoveExternalDeviceAt(ByVal index As Integer, ByVal lindex As UInt32) Implements SwitchBoardOM.RemoveExternalDeviceAt
             _check_undo()
             _RemoveExternalDeviceAt(index, lindex)
         End Sub

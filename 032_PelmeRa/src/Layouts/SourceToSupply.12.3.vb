@@ -75,12 +75,12 @@ Namespace Layouts
             Return mine
         End Function
 
-        Public Overridable Function clone_for_new_supply() As ExposedLayoutOM Implements ExposedLayoutOM.clone_for_new_supply
+        Public Overridable Function clone_for_new_supply() As ExposedLayoutOM
             Dim mine As ExposedLayoutOM = New SourceToSupply(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.ForSupply)
             Return mine
         End Function
 
-        Public Function clone_with_supplies() As Object Implements ExposedLayoutOM.clone_with_supplies
+        Public Function clone_with_supplies() As Object
             Dim mine As Object = New SourceToSupply(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.Copy)
             Return mine
         End Function
@@ -128,7 +128,7 @@ Namespace Layouts
             feeder._reposition_external_devices(idx, side)
         End Sub
 
-        Public Overrides Function _off_r(Of R As _Abstract, D As _ExtBase)() As Geometry.gPoint
+        Public Overrides Function _off_r(Of R As {New, Relative}, D As {New, Cumulative})() As Geometry.gPoint
             Return _off_pair(Of R, D)(T1, T2)
         End Function
         ''' <summary>

@@ -117,9 +117,9 @@ Namespace Layouts
                     End If
                     ' The earlier value is saved so that the orphan case can restore it rather
                     ' than resetting it to False.
-                    Dim _hide_conductor As Boolean = Functions.SkipRaiseDrawConductor
+                    Dim _hide_conductor As Boolean = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
                     If for_make_orphand Then
-                        Functions.SkipRaiseDrawConductor = True
+                        ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
                     End If
 
                     If TypeOf _supplies(u) Is SwitchBoardOM Then
@@ -131,7 +131,7 @@ Namespace Layouts
                     _switchboard.MakeClosedOtherSwitchboard(u)
                     _make_closed_post_op(_switchboard, _supplies(u), _supplies_indices(u), _root_container, _guid)
                     If for_make_orphand Then
-                        Functions.SkipRaiseDrawConductor = _hide_conductor
+                        ElectricalOMCommon.Functions.SkipRaiseDrawConductor = _hide_conductor
                     End If
 
                     If Not for_parallel Then
@@ -181,12 +181,12 @@ Namespace Layouts
                                                 Dim __supply As supply = _supply.TreeNode
 
                                                 If __supply.ParallelSourcesCount > 1 AndAlso __supply.ParallelSources.Contains(p) Then
-                                                    Dim hide_conductor As Boolean = Functions.SkipRaiseDrawConductor
-                                                    Functions.SkipRaiseDrawConductor = True
+                                                    Dim hide_conductor As Boolean = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
+                                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
 
                                                     Switchboard.Internal._make_closed(index, True)
                                                     nswitchboard._closed._val = True
-                                                    Functions.SkipRaiseDrawConductor = hide_conductor
+                                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = hide_conductor
                                                     ' A board can match both the identical and the
                                                     ' non-identical test. Dictionary.Add throws on a
                                                     ' duplicate key, so the key is checked first.
@@ -195,11 +195,11 @@ Namespace Layouts
                                                     End If
                                                 End If
                                                 If __supply.ParallelNonIndenticalSourcesCount > 1 AndAlso __supply.ParallelNonIndenticalSources.Contains(p) Then
-                                                    Dim hide_conductor As Boolean = Functions.SkipRaiseDrawConductor
-                                                    Functions.SkipRaiseDrawConductor = True
+                                                    Dim hide_conductor As Boolean = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
+                                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
                                                     Switchboard.Internal._make_closed(index, True)
                                                     nswitchboard._closed._val = True
-                                                    Functions.SkipRaiseDrawConductor = hide_conductor
+                                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = hide_conductor
                                                     If Not tie_exc.ContainsKey(item) Then
                                                         tie_exc.Add(item, True)
                                                     End If

@@ -348,10 +348,10 @@ Namespace Layouts
             ' indexes. The default of -1 applies when a caller has no index.
             _replace_conductor_padding(_old_supply, _new_supply, _old_index, _new_index)
         End Sub
-        Private Sub SwitchBoardOM_reset_supply_information(_old_supply As Primitives.CircuitOM, _new_supply As Primitives.CircuitOM, _old_index As Integer, _new_index As Integer) Implements Primitives.SwitchBoardOM._reset_supply_information
+        Private Sub SwitchBoardOM_reset_supply_information(_old_supply As Primitives.CircuitOM, _new_supply As Primitives.CircuitOM, Optional _old_index As Integer = -1, Optional _new_index As Integer = -1)
             Me._reset_supply_information(_old_supply, _new_supply, _old_index, _new_index)
         End Sub
-        Private Sub SwitchBoardOM_reset_supply_information_for_change_of_shape(_old_supply As Primitives.CircuitOM, _new_supply As Primitives.CircuitOM, _old_index As Integer, _new_index As Integer) Implements Primitives.SwitchBoardOM._reset_supply_information_for_change_of_shape
+        Private Sub SwitchBoardOM_reset_supply_information_for_change_of_shape(_old_supply As Primitives.CircuitOM, _new_supply As Primitives.CircuitOM, _old_index As Integer, _new_index As Integer)
             Me._reset_supply_information_for_change_of_shape(_old_supply, _new_supply, _old_index, _new_index)
         End Sub
         ''' <summary>

@@ -13,7 +13,7 @@ Namespace Layouts
         Inherits BaseExtensionBoard(Of SourceType, ContainerType)
         Implements Primitives.SwitchBoardOM
 
-        Public Function clone_with_supplies(ByVal group As vdPrimaries.vdGroup, ByVal switchboards As ContainerType, ByVal supplies As ContainerType, ByVal supplies_indices() As Object, ByVal layout_manager As Ptr(Of LayoutOM), ByVal layout_manager_index As Ptr(Of Integer), ByVal layout_manager_supply_index As Ptr(Of Integer), ByVal active_supply As Ptr(Of LayoutOM), ByVal active_supply_index As Ptr(Of Integer), ByVal closed As Ptr(Of Boolean)) As Object Implements ExposedLayoutOM.clone_with_supplies, Primitives.ExposedLayoutOM.clone_with_supplies
+        Public Function clone_with_supplies(ByVal group As vdPrimaries.vdGroup, ByVal switchboards As ContainerType, ByVal supplies As ContainerType, ByVal supplies_indices() As Object, ByVal layout_manager As Ptr(Of LayoutOM), ByVal layout_manager_index As Ptr(Of Integer), ByVal layout_manager_supply_index As Ptr(Of Integer), ByVal active_supply As Ptr(Of LayoutOM), ByVal active_supply_index As Ptr(Of Integer), ByVal closed As Ptr(Of Boolean)) As Object
             Return New SourceToSupply(Of SourceType, ContainerType)(Me, group, switchboards, supplies, supplies_indices, layout_manager, layout_manager_index, layout_manager_supply_index, active_supply, active_supply_index, closed)
         End Function
 
@@ -159,39 +159,39 @@ Namespace Layouts
             Next
         End Sub
 
-        Private Sub _handle_untether_from_right2(_inclusive As Boolean) Implements SwitchBoardOM._handle_untether_from_right
+        Private Sub _handle_untether_from_right2(Optional _inclusive As Boolean = True)
             _handle_untether_from_right(_inclusive)
         End Sub
 
-        Private Sub _handle_untether_from_left2(_inclusive As Boolean) Implements SwitchBoardOM._handle_untether_from_left
+        Private Sub _handle_untether_from_left2(Optional _inclusive As Boolean = True)
             _handle_untether_from_left(_inclusive)
         End Sub
 
-        Private Sub _handle_untether_internal2() Implements SwitchBoardOM._handle_untether_internal
+        Private Sub _handle_untether_internal2()
             _handle_untether_internal()
         End Sub
 
-        Private Sub _handle_tether_from_right2(_inclusive As Boolean) Implements SwitchBoardOM._handle_tether_from_right
+        Private Sub _handle_tether_from_right2(Optional _inclusive As Boolean = True)
             _handle_tether_from_right(_inclusive)
         End Sub
 
-        Private Sub _handle_tether_from_left2(_inclusive As Boolean) Implements SwitchBoardOM._handle_tether_from_left
+        Private Sub _handle_tether_from_left2(Optional _inclusive As Boolean = True)
             _handle_tether_from_left(_inclusive)
         End Sub
 
-        Private Sub _handle_tether_internal2() Implements SwitchBoardOM._handle_tether_internal
+        Private Sub _handle_tether_internal2()
             _handle_tether_internal()
         End Sub
 
-        Private Sub _after_change_of_layer_for_self2() Implements SwitchBoardOM._after_change_of_layer_for_self
+        Private Sub _after_change_of_layer_for_self2()
             _after_change_of_layer_for_self()
         End Sub
 
-        Private Sub _after_change_of_layer_from_right2(_inclusive As Boolean) Implements SwitchBoardOM._after_change_of_layer_from_right
+        Private Sub _after_change_of_layer_from_right2(Optional _inclusive As Boolean = True)
             _after_change_of_layer_from_right(_inclusive)
         End Sub
 
-        Private Sub _after_change_of_layer_from_left2(_inclusive As Boolean) Implements SwitchBoardOM._after_change_of_layer_from_left
+        Private Sub _after_change_of_layer_from_left2(Optional _inclusive As Boolean = True)
             _after_change_of_layer_from_left(_inclusive)
         End Sub
 
@@ -295,7 +295,7 @@ Namespace Layouts
             Return _s
         End Function
 
-        Private Function _obtain_managed_dbs_from_left2(ByRef _pairs As List(Of Triplet), _inclusive As Boolean, _include_downstream As Boolean) As List(Of CircuitOM) Implements SwitchBoardOM._obtain_managed_dbs_from_left
+        Private Function _obtain_managed_dbs_from_left2(ByRef _pairs As List(Of Triplet), Optional _inclusive As Boolean = False, Optional _include_downstream As Boolean = True) As List(Of CircuitOM)
             Return _obtain_managed_dbs_from_left(_pairs, _inclusive, _include_downstream)
         End Function
     End Class

@@ -17,11 +17,11 @@ Namespace Layouts
         ''' <param name="_cond"></param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Private Function _obtain_vdgroups_from_right_ifc(ByVal _cond As Boolean) As vdPrimaries.vdGroup Implements SwitchBoardOM._obtain_vdgroups_from_right
+        Private Function _obtain_vdgroups_from_right_ifc(Optional ByVal _cond As Boolean = False) As vdPrimaries.vdGroup
             Return _obtain_vdgroups_from_right(_cond)
         End Function
 
-        Private Function _obtain_vdgroups_from_left_ifc(ByVal _cond As Boolean) As vdPrimaries.vdGroup Implements SwitchBoardOM._obtain_vdgroups_from_left
+        Private Function _obtain_vdgroups_from_left_ifc(Optional ByVal _cond As Boolean = False) As vdPrimaries.vdGroup
             Return _obtain_vdgroups_from_left(_cond)
         End Function
 

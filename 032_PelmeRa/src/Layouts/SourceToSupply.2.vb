@@ -205,7 +205,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
     ''' _check_undo runs before the position is read, because callers go on to move the next
     ''' section.
     ''' </summary>
-    Public Function _next_position() As MiviTro.Geometry.gPoint Implements Primitives.SwitchBoardOM._next_position
+    Public Function _next_position() As MiviTro.Geometry.gPoint
         _check_undo()
         Return Internal._next_position
     End Function
@@ -239,7 +239,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
     Public Function _switch_open() As Boolean Implements Primitives.SwitchBoardOM._switch_open
         Return Internal._switch_open
     End Function
-    Protected Function _get_active_previous() As Primitives.SwitchBoardOM Implements Primitives.SwitchBoardOM._get_active_previous
+    Protected Function _get_active_previous() As Primitives.SwitchBoardOM
         If _previous_switchboard._val Is Nothing Then
             Return Nothing
         End If
@@ -247,7 +247,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, Primitives.FeederOM
         ' the one that was linked.
         Return _previous_switchboard._val.ActiveSwitchboard()
     End Function
-    Protected Function _get_active_next() As Primitives.SwitchBoardOM Implements Primitives.SwitchBoardOM._get_active_next
+    Protected Function _get_active_next() As Primitives.SwitchBoardOM
         If _next_switchboard._val Is Nothing Then
             Return Nothing
         End If

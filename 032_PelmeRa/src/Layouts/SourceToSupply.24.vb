@@ -11,7 +11,7 @@ Namespace Layouts
         ''' board's position, then the CPD and RCD at the protection position from SuppliesIndexes.
         ''' If no board matches, nothing changes.
         ''' </summary>
-        Public Function UpdateSupplyFromTreeNode(db As ElectricalOMCommon.db)
+        Public Function UpdateSupplyFromTreeNode(db As ElectricalOMCommon.db) Implements SwitchBoardOM.UpdateSupplyFromTreeNode
 
             Dim c As CircuitOM
             Dim sb As SwitchBoardOM = Nothing
@@ -164,68 +164,6 @@ Namespace Layouts
         End Sub
 
 
-        ''' <summary>
-        ''' Walks left through previous boards until it finds the left end, which has no previous
-        ''' board but does have a next one. Reached_left is ByRef and shared by every recursive
-        ''' call, so once it is set, every later call walks right instead. Each board is added as
-        ''' its ActiveSwitchboard, and Contains prevents duplicates. A board with no neighbours
-        ''' leaves the list unchanged.
-        ''' </summary>
-        Public Sub _optain_all_coupled_switchboards(ByRef list As List(Of SwitchBoardOM), ByRef reached_left As Boolean, stop_at_opened_coupler As Boolean)
-
-            If Not reached_left Then
-
-                If Me._previous_switchboard._val Is Nothing AndAlso Not Me._next_switchboard._val Is Nothing Then
-
-                    reached_left = True
-
-                    ' With stop_at_opened_coupler, the walk does not cross a coupler whose switch
-                    ' is open on the side facing the walk.
-                    If stop_at_opened_coupler Then
-                        If Not Me._next_switchboard._val._left_switch_open Then
-                            If Not list.Contains(Me._next_switchboard._val.ActiveSwitchboard) Then
-                                list.Add(Me._next_switchboard._val.ActiveSwitchboard)
-                            End If
-                            Me._next_switchboard._val._optain_all_coupled_switchboards(list, reached_left, stop_at_opened_coupler)
-                        End If
-                    Else
-
-
-                        If Not list.Contains(Me._next_switchboard._val.ActiveSwitchboard) Then
-                            list.Add(Me._next_switchboard._val.ActiveSwitchboard)
-                        End If
-                        Me._next_switchboard._val._optain_all_coupled_switchboards(list, reached_left, stop_at_opened_coupler)
-
-                    End If
-
-                    Exit Sub
-
-                ElseIf Not Me._previous_switchboard._val Is Nothing Then
-
-                    If Not stop_at_opened_coupler OrElse Not Me._previous_switchboard._val._right_switch_open Then
-
-                        If Not list.Contains(Me._previous_switchboard._val.ActiveSwitchboard) Then
-                            list.Add(Me._previous_switchboard._val.ActiveSwitchboard)
-                        End If
-
-                        Me._previous_switchboard._val._optain_all_coupled_switchboards(list, reached_left, stop_at_opened_coupler)
-                    End If
-                End If
-
-            ElseIf Not Me._next_switchboard._val Is Nothing Then
-
-                ' The first Contains check stops re-entering a next board that is already listed,
-                ' so the recursion ends.
-                If Not list.Contains(Me._next_switchboard._val) AndAlso (Not stop_at_opened_coupler OrElse Not Me._next_switchboard._val._left_switch_open) Then
-                    If Not list.Contains(Me._next_switchboard._val.ActiveSwitchboard) Then
-                        list.Add(Me._next_switchboard._val.ActiveSwitchboard)
-                        Me._next_switchboard._val._optain_all_coupled_switchboards(list, reached_left, stop_at_opened_coupler)
-                    End If
-                End If
-
-            End If
-
-        End Sub
 
         Public Sub _condition_for_sections() Implements Primitives.SwitchBoardOM._condition_for_sections
 
@@ -479,32 +417,6 @@ Namespace Layouts
             Return MyBase._retrieve_number_of_modules(VDFTypes.FeederSide.One) + Me._number_of_modules_from_left(False) + Me._number_of_modules_from_right(False)
         End Function
 
-        ''' <summary>
-        ''' Returns False while disposal has begun. Otherwise the circuit counts as downstream if it
-        ''' is in the chain in either direction, or is, or lies below, a db managed on side One.
-        ''' </summary>
-        Protected Function _downstream_for_layer_transfer_left_or_right(_circuit As CircuitOM, _begun_dispose As Boolean) As Boolean
-            Dim next_switch As SwitchBoardOM = Me._get_active_next
-            Dim prev_switch As SwitchBoardOM = Me._get_active_previous
-            Dim dbs As List(Of Algo.Triplet) = Nothing
-            Dim left_dbs As IEnumerable(Of CircuitOM) = Me._obtain_managed_dbs(dbs, VDFTypes.FeederSide.One, False)
-
-            If Not _begun_dispose Then
-
-                Dim ret As Boolean = False
-
-                ret = ret Or Me._find_from_left(_circuit) Or Me._find_from_right(_circuit)
-
-                For Each g As GroupOM In left_dbs
-
-                    ret = ret Or _circuit Is g Or g._downstream_for_layer_transfer(_circuit, _begun_dispose)
-
-                Next
-
-                Return ret
-
-            End If
-        End Function
 
         Public Overrides Sub ShowConductor(node As ElectricalOMCommon.Tree.TreeNode) Implements Primitives.LayoutOM.ShowConductor
 

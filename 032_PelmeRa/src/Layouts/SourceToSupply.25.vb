@@ -23,13 +23,6 @@ Namespace Layouts
                 Return MyBase.Internal
             End Get
         End Property
-        Public Overrides Function _downstream_for_layer_transfer(ByVal _circuit As CircuitOM,
-                                                   ByVal _begun_dispose As Boolean) As Boolean Implements SwitchBoardOM._downstream_for_layer_transfer
-            'handle db at left and right manually
-            'get db managers at left and right
-            Return _downstream_for_layer_transfer_left_or_right(_circuit, _begun_dispose) Or
-                                _downstream_from_layer_transfer_self(_circuit, _begun_dispose)
-        End Function
         ''' <summary>
         ''' Walks right making each section non-central and stops at a section that is coupled with
         ''' no source.

@@ -13,45 +13,8 @@ Namespace Layouts
         Implements System.Runtime.Serialization.ISerializable
 #Region "Properties"
         Public Property _IsImediatedCouplingSection As Boolean Implements SwitchBoardOM._IsImediatedCouplingSection
-
-        ''' <summary>
-        ''' Walks left first until a board with no previous one is found, then sets reached_left,
-        ''' which is ByRef so callers see it, and walks right adding each next board's
-        ''' ActiveSwitchboard. A board is only added when reached as a neighbour, so a lone board
-        ''' with no neighbours leaves the list unchanged.
-        ''' </summary>
-        Public Sub _optain_all_coupled_switchboards(ByRef list As List(Of SwitchBoardOM), ByRef reached_left As Boolean) Implements SwitchBoardOM._optain_all_coupled_switchboards
-            If reached_left Then
-                ' In the rightward pass the Contains checks also stop the recursion, so a board
-                ' already listed is not walked again.
-                If Me._next_switchboard._val IsNot Nothing Then
-                    If Not list.Contains(_next_switchboard._val) Then
-                        If Not list.Contains(_next_switchboard._val.ActiveSwitchboard) Then
-                            list.Add(_next_switchboard._val.ActiveSwitchboard)
-                            _next_switchboard._val._optain_all_coupled_switchboards(list, reached_left)
-                        End If
-                    End If
-                End If
-            Else
-                If Me._previous_switchboard._val Is Nothing Then
-                    If Me._next_switchboard._val IsNot Nothing Then
-                        reached_left = True
-                        If Not list.Contains(_next_switchboard._val.ActiveSwitchboard) Then
-                            list.Add(_next_switchboard._val.ActiveSwitchboard)
-                        End If
-                        _next_switchboard._val._optain_all_coupled_switchboards(list, reached_left)
-
-                    End If
-                Else
-                    If Not list.Contains(_previous_switchboard._val.ActiveSwitchboard) Then
-                        list.Add(_previous_switchboard._val.ActiveSwitchboard)
-                    End If
-                    _previous_switchboard._val._optain_all_coupled_switchboards(list, reached_left)
-                End If
-            End If
-
-        End Sub
 #End Region
+
 #Region "Functions Handles"
         Protected Overrides Sub _force_normal_layout_post_op()
 

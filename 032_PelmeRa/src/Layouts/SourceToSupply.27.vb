@@ -28,7 +28,7 @@ Namespace Layouts
                 End If
             End If
 		End Sub
-		Private Sub SwitchBoardOM_internal_make_open(ByVal u As UInteger) Implements SwitchBoardOM._internal_make_open
+		Private Sub SwitchBoardOM_internal_make_open(ByVal u As UInteger)
 			_internal_make_open(u)
 		End Sub
 		Protected Sub ConditionalMakeOpen(ByVal _other_board As SwitchBoardOM)

@@ -142,7 +142,7 @@ Namespace Layouts
             _layout_final_circuits_from_left(_final_circuits)
         End Sub
 
-        Private Sub SourceToSupply__layout_final_circuits_from_right(ByVal _final_circuits As System.Collections.Generic.List(Of Primitives.CircuitOM), ByVal _downstream As Boolean) Implements Primitives.SwitchBoardOM._layout_final_circuits_from_right
+        Private Sub SourceToSupply__layout_final_circuits_from_right(ByVal _final_circuits As System.Collections.Generic.List(Of Primitives.CircuitOM), Optional ByVal _downstream As Boolean = True)
             _layout_final_circuits_from_right(_final_circuits, _downstream)
         End Sub
 

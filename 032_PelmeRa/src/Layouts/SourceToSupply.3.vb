@@ -216,12 +216,12 @@ Namespace Layouts
             ' Everything from here is one "Decoupling" undo step, and conductor redraws are
             ' suppressed while the boards are split.
             Call _tree._RaiseNeedsBeginUndo("Decoupling", False, _old_undo_id)
-            Dim _skip_raise_draw As Boolean = Functions.SkipRaiseDrawConductor
-            Functions.SkipRaiseDrawConductor = True
+            Dim _skip_raise_draw As Boolean = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
+            ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
             Call Me._remove_next_switchboard_internal()
             ' Restored to the saved value rather than to False, so an outer caller that had
             ' already suppressed redraws keeps its setting.
-            Functions.SkipRaiseDrawConductor = _skip_raise_draw
+            ElectricalOMCommon.Functions.SkipRaiseDrawConductor = _skip_raise_draw
             Call _tree._RaiseNeedsEndUndo(_old_undo_id)
 
         End Sub

@@ -18,7 +18,7 @@ Namespace Layouts
         Private Sub SwitchBoardOM__draw_conductors_final_circuits_from_left()
             _draw_conductors_final_circuits_from_left()
         End Sub
-        Private Sub SwitchBoardOM__draw_conductors_final_circuits_from_right(ByVal _downstream As Boolean) Implements SwitchBoardOM._draw_conductors_final_circuits_from_right
+        Private Sub SwitchBoardOM__draw_conductors_final_circuits_from_right(Optional ByVal _downstream As Boolean = True)
             _draw_conductors_final_circuits_from_right(_downstream)
         End Sub
         ''' <summary>

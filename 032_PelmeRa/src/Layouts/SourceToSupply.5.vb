@@ -75,13 +75,13 @@ Namespace Layouts
         Private Sub _layout_final_circuits_from_left_m(_final_circuits As List(Of CircuitOM))
             _layout_final_circuits_from_left(_final_circuits)
         End Sub
-        Private Sub _layout_final_circuits_from_right_m(_final_circuits As List(Of CircuitOM), _downstream As Boolean) Implements SwitchBoardOM._layout_final_circuits_from_right
+        Private Sub _layout_final_circuits_from_right_m(_final_circuits As List(Of CircuitOM), Optional _downstream As Boolean = True)
             _layout_final_circuits_from_right(_final_circuits, _downstream)
         End Sub
         Private Sub _draw_conductors_final_circuits_from_left_m()
             _draw_conductors_final_circuits_from_left()
         End Sub
-        Private Sub _draw_conductors_final_circuits_from_right_m(_downstream As Boolean) Implements SwitchBoardOM._draw_conductors_final_circuits_from_right
+        Private Sub _draw_conductors_final_circuits_from_right_m(Optional _downstream As Boolean = True)
             _draw_conductors_final_circuits_from_right(_downstream)
         End Sub
         ''' <summary>

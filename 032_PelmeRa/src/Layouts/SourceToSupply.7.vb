@@ -172,10 +172,10 @@ Namespace Layouts
                 _post_untether(value)
             End Set
         End Property
-        Private Sub SwitchBoardOM_untethered_from_left(_value As Boolean, _inclusive As Boolean) Implements SwitchBoardOM._untethered_from_left
+        Private Sub SwitchBoardOM_untethered_from_left(_value As Boolean, Optional _inclusive As Boolean = False)
             Me._untethered_from_left(_value, _inclusive)
         End Sub
-        Private Sub SwitchBoardOM_untethered_from_right(_value As Boolean, _inclusive As Boolean) Implements SwitchBoardOM._untethered_from_right
+        Private Sub SwitchBoardOM_untethered_from_right(_value As Boolean, Optional _inclusive As Boolean = False)
             Me._untethered_from_right(_value, _inclusive)
         End Sub
         Public Overrides Property Untethered() As Boolean
@@ -326,9 +326,9 @@ Namespace Layouts
             ' Nodes are collected first and removed afterwards, because removing during this loop
             ' would change the collection being enumerated.
             For Each _node In TreeNode.Nodes
-                If TypeOf _node Is spare AndAlso CType(_node, spare)._auto_node Then
-                    CType(CType(_node, spare).Switchboard, SwitchBoardOM).AutoSpareNode = Nothing
-                    CType(CType(_node, spare).Switchboard.TreeNode, element).auto_node_way = 0
+                If TypeOf _node Is ElectricalOMCommon.spare AndAlso CType(_node, ElectricalOMCommon.spare)._auto_node Then
+                    CType(CType(_node, ElectricalOMCommon.spare).Switchboard, SwitchBoardOM).AutoSpareNode = Nothing
+                    CType(CType(_node, ElectricalOMCommon.spare).Switchboard.TreeNode, element).auto_node_way = 0
                     _to_remove.Add(_node)
                 End If
             Next

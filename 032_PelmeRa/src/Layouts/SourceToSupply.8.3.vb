@@ -105,10 +105,6 @@ Namespace Layouts
 #End Region
 
 #Region "Cables activation/deactivation symbolization"
-        Public Overrides Sub CableSymbolization(Optional ByVal redraw As Boolean = True)
-            _check_undo()
-            _cable_symbolization_internal()
-        End Sub
 #End Region
 
 #Region "Activation Deactivation"

@@ -171,7 +171,7 @@ Namespace Layouts
             End If
 
         End Sub
-        Protected Overrides Sub _add_group_coord_post_op()
+        Protected Overridable Overloads Sub _add_group_coord_post_op()
             Dim _next As SwitchBoardOM = _get_active_next()
             If _next Is Nothing Then Exit Sub
             CType(_next, GroupOM)._add_group_coord_below()

@@ -383,7 +383,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Private Sub _replace_supplies2(_update As Boolean, allow_non_actve As Boolean) Implements SwitchBoardOM._replace_supplies
+        Private Sub _replace_supplies2(Optional _update As Boolean = True, Optional allow_non_actve As Boolean = False)
             Me._replace_supplies(_update, allow_non_actve)
         End Sub
 

@@ -42,11 +42,11 @@ Namespace Layouts
 
             Try
                 _controllem.TreeView.SkipTreeSelectEvent = True
-                Dim old_skip_raise_draw_conductor = Functions.SkipRaiseDrawConductor
+                Dim old_skip_raise_draw_conductor = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
                 Try
                     ' Conductor redraws are suppressed only when at most one supply exists. The
                     ' old flag is restored in the outer Finally.
-                    Functions.SkipRaiseDrawConductor = Supplies.Count <= 1
+                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = Supplies.Count <= 1
                     ' The token returned here must be passed back to EnableLayout in the Finally.
                     Dim _current_guid = _controllem.DisableLayout()
                     Dim _fallback_spare_node As element = Nothing
@@ -69,14 +69,14 @@ Namespace Layouts
                                 Dim _previous_supply = CType(_previous_layout_manager, CircuitOM)
                                 _fallback_node_index = _previous_sb.Circuits.IndexOf(ActiveSwitchboard)
                                 If _fallback_node_index >= 0 Then
-                                    Dim _to_delete As New List(Of spare)
+                                    Dim _to_delete As New List(Of ElectricalOMCommon.spare)
 
                                     ' Auto spares are collected first and removed afterwards, so
                                     ' the Nodes collection is not changed while it is being
                                     ' enumerated.
                                     For Each node As Tree.TreeNode In switchboard_node.Nodes
                                         If node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare Then
-                                            Dim _spare As spare = node
+                                            Dim _spare As ElectricalOMCommon.spare = node
                                             If _spare._auto_node Then
                                                 _to_delete.Add(_spare)
                                             End If
@@ -191,7 +191,7 @@ Namespace Layouts
                         _controllem.EnableLayout(_current_guid)
                     End Try
                 Finally
-                    Functions.SkipRaiseDrawConductor = old_skip_raise_draw_conductor
+                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = old_skip_raise_draw_conductor
                     ' The suppression flag has been restored, so compacted layouts redraw every
                     ' circuit's conductor here.
                     If _previous_layout_manager.CompactedMode Then
@@ -266,7 +266,7 @@ Namespace Layouts
                 _obtain_tree_view.NeedCopyDistributionCircuit(CType(given_node, Tree.TreeNode), _source_node)
             End If
             ' A fresh unique id keeps the copied node from sharing an id with its source.
-            Functions._apply_unique_id(CType(_source_node, Object))
+            ElectricalOMCommon.Functions._apply_unique_id(CType(_source_node, Object))
             _result.TreeNode = _source_node
             CType(_source_node, Tree.TreeNode).ExtendedTag = _result
 

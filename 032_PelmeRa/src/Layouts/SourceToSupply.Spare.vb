@@ -27,7 +27,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
 
 
         Dim _root_container As RootContainer = _obtain_root_container()
-        Dim _waiting_list As List(Of spare) = New List(Of spare)()
+        Dim _waiting_list As List(Of ElectricalOMCommon.spare) = New List(Of ElectricalOMCommon.spare)()
         For Each _pos In _position_information(True)
 
             Dim circuit = _pos._circuit
@@ -50,7 +50,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
                 circuit.TreeNode IsNot Nothing AndAlso
                 circuit.TreeNode.TreeView Is Nothing Then
                 Dim db_node As DistributionBoard = CType(circuit.TreeNode, DistributionBoard)
-                Dim _spare As spare = db_node._auto_spare_node_to_show()
+                Dim _spare As ElectricalOMCommon.spare = db_node._auto_spare_node_to_show()
                 Dim _active As SwitchBoardOM = CType(circuit, SwitchBoardOM).ActiveSwitchboard
                 _spare._watt = 0
                 _spare.type = db_node.type

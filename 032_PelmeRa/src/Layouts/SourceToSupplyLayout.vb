@@ -32,17 +32,17 @@ Namespace Layouts
                                     ' The previous value is restored rather than reset to False,
                                     ' so a caller that already suppressed conductor redraw keeps
                                     ' it suppressed.
-                                    Dim old = Functions.SkipRaiseDrawConductor
-                                    Functions.SkipRaiseDrawConductor = True
+                                    Dim old = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
+                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
                                     Internal._make_closed(u)
-                                    Functions.SkipRaiseDrawConductor = old
+                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = old
                                     has_other_end = True
                                 End If
                                 If _other_sup.ParallelNonIndenticalSourcesCount > 1 AndAlso _other_sup.ParallelNonIndenticalSources.Contains(sp) Then
-                                    Dim old = Functions.SkipRaiseDrawConductor
-                                    Functions.SkipRaiseDrawConductor = True
+                                    Dim old = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
+                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
                                     Internal._make_closed(u)
-                                    Functions.SkipRaiseDrawConductor = old
+                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = old
                                     has_other_end = True
                                 End If
                             End If
@@ -52,17 +52,17 @@ Namespace Layouts
                             If Not other_sup.Group Is Nothing AndAlso TypeOf other_sup.Group Is SingleSource Then
                                 Dim _other_sup As supply = CType(other_sup.Group, CircuitOM).TreeNode
                                 If _other_sup.ParallelSourcesCount > 1 AndAlso _other_sup.ParallelSources.Contains(sp) Then
-                                    Dim old = Functions.SkipRaiseDrawConductor
-                                    Functions.SkipRaiseDrawConductor = True
+                                    Dim old = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
+                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
                                     Internal._make_closed(u)
-                                    Functions.SkipRaiseDrawConductor = old
+                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = old
                                     has_other_end = True
                                 End If
                                 If _other_sup.ParallelNonIndenticalSourcesCount > 1 AndAlso _other_sup.ParallelNonIndenticalSources.Contains(sp) Then
-                                    Dim old = Functions.SkipRaiseDrawConductor
-                                    Functions.SkipRaiseDrawConductor = True
+                                    Dim old = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
+                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
                                     Internal._make_closed(u)
-                                    Functions.SkipRaiseDrawConductor = old
+                                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = old
                                     has_other_end = True
                                 End If
                             End If
@@ -71,10 +71,10 @@ Namespace Layouts
                 End If
                 Me._closed._val = False
                 If Not has_other_end Then
-                    Dim old = Functions.SkipRaiseDrawConductor
-                    Functions.SkipRaiseDrawConductor = True
+                    Dim old = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
+                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
                     Internal._make_open(u)
-                    Functions.SkipRaiseDrawConductor = old
+                    ElectricalOMCommon.Functions.SkipRaiseDrawConductor = old
                     ' When following the path, closed parallel switches of other boards are opened
                     ' too. A parallel switch that is not a slot here gives index -1 and is
                     ' skipped.
@@ -91,10 +91,10 @@ Namespace Layouts
                                     Dim indx As Integer = Me.Switchboards.IndexOf(sb_switch)
                                     If indx >= 0 AndAlso
                                         sb_switch.GetIsClosedSwitch(indx) Then
-                                        old = Functions.SkipRaiseDrawConductor
-                                        Functions.SkipRaiseDrawConductor = True
+                                        old = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
+                                        ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
                                         Internal._make_open(indx)
-                                        Functions.SkipRaiseDrawConductor = old
+                                        ElectricalOMCommon.Functions.SkipRaiseDrawConductor = old
                                         has_other_end = True
                                     End If
                                 Next

@@ -181,7 +181,7 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederO
     ''' <summary>
     ''' The _side argument is not used; the same side-One delegate is returned for every side.
     ''' </summary>
-    <Runtime.CompilerServices.IndexerName("_func_draw_conductor_groups")> Default Public Overrides ReadOnly Property _
+    <Runtime.CompilerServices.IndexerName("_func_draw_conductor_groups")> Public Overrides ReadOnly Property _
         _func_draw_conductor_groups( _
         Optional ByVal _side As FeederSide = FeederSide.One) _
         As System.Action(Of System.Collections.Generic.IEnumerable(Of CircuitOM), _

@@ -146,7 +146,7 @@ Namespace Layouts
         ''' <param name="circuit"></param>
         ''' <param name="_index"></param>
         ''' <remarks></remarks>
-        Protected Overrides Sub _handle_spare(ByVal circuit As CircuitOM, _index As UInt32)
+        Protected Overridable Sub _handle_spare(ByVal circuit As CircuitOM, _index As UInt32)
             ' When _handle_spare_internal returns False, the circuit is shown again as a normal
             ' circuit and the spare at its index is removed.
             If Not Me._handle_spare_internal(circuit, _index, CType(circuit.TreeNode, ElectricalOMCommon.element)) Then
@@ -176,7 +176,7 @@ Namespace Layouts
         ''' <param name="_phase"></param>
         ''' <param name="_label"></param>
         ''' <remarks>28November 2017</remarks>
-        Protected Overrides Sub _install_spare(_index As UInt32, _phase As ElectricalOMCommon.Elements.Phase, _label As String)
+        Protected Overridable Sub _install_spare(_index As UInt32, _phase As ElectricalOMCommon.Elements.Phase, _label As String)
             ' _index is external. The spare goes to the mapped internal index on its mapped side,
             ' and connections are reset with that internal index.
             Dim _i_index As UInt32 = _internal_index(_index)
@@ -185,7 +185,7 @@ Namespace Layouts
             Me._reset_all_connections_from_phase(_index:=_i_index, _phase:=_phase, _side:=_side)
         End Sub
 
-        Protected Overrides Sub _install_spd(_index As UInt32, _phase As ElectricalOMCommon.Elements.Phase, _label As String)
+        Protected Overridable Sub _install_spd(_index As UInt32, _phase As ElectricalOMCommon.Elements.Phase, _label As String)
             Dim _i_index As UInt32 = _internal_index(_index)
             Dim _side As FeederSide = Me._side(_index)
             Me.Internal._install_spd(_i_index, _label, _phase, _side)

@@ -14,7 +14,7 @@ Namespace Layouts
 Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
     Inherits BasicLayout(Of SourceType)
     'mirror revert does not have the same effect as transforamtion
-    Public Overrides Sub ReorientateFigures(ByVal M As Matrix)
+    Public Overridable Overloads Sub ReorientateFigures(ByVal M As Matrix)
         Dim _entities As New List(Of vdFigure)
         Dim _untethered As New List(Of vdFigure)
         _untethered_entities(_untethered)

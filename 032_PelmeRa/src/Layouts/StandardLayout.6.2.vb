@@ -196,7 +196,7 @@ Namespace Layouts
             Me.AfterModification
         End Sub
 
-        Protected sub _Collapse(ByVal index As UInt32, ByVal ph As ElectricalOMCommon.Elements.Phase, ByVal side As feederside)
+        Protected Overloads sub _Collapse(ByVal index As UInt32, ByVal ph As ElectricalOMCommon.Elements.Phase, ByVal side As feederside)
              ' Each way is collapsed before its dependent devices are laid out.
              Me.Source.Collapse(Index,side)
             Me.Source.LayoutDependentDevices(Index,side)

@@ -19,7 +19,7 @@ Namespace Layouts
 #Region "public methods"
 
 
-        Protected Overridable Sub _reset_connections_from_index(ByVal index As UInteger, ByVal _circuit As Primitives.CircuitOM)
+        Protected Overridable Overloads Sub _reset_connections_from_index(ByVal index As UInteger, ByVal _circuit As Primitives.CircuitOM)
             ' Splits a combined index into its side-relative index and side before resetting from
             ' the circuit's phase.
             _reset_connections_from_phase(_internal_index(index), _circuit.Phase, _side(index))

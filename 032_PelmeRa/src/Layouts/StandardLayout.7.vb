@@ -21,7 +21,7 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, Primiti
                                                                         False, False, True,
                                                                         Nothing, node.HideKA, node, False))
     End Function
-    Public Sub _install_protective_device_cpd(node As Object, index As UInteger, side As VDFTypes.FeederSide, _offset As UInteger, Optional lindex As Object = Nothing, Optional _label_properties As VDFTypes.LabelProperties = Nothing)
+    Public Overloads Sub _install_protective_device_cpd(node As Object, index As UInteger, side As VDFTypes.FeederSide, _offset As UInteger, Optional lindex As Object = Nothing, Optional _label_properties As VDFTypes.LabelProperties = Nothing)
         ' node is late-bound here, so a node without useCPD fails at run time. When useCPD is
         ' false nothing is installed.
         If node.useCPD Then
@@ -58,7 +58,7 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, Primiti
         Dim rcd = node.DeviceInRCD
         Return New VDFTypes.RCD(rcd.SymbolName, node.getUseRCDDescription(False, True))
     End Function
-    Public Sub _install_protective_device_rcd(node As ElectricalOMCommon.element, index As UInteger, side As VDFTypes.FeederSide, _offset As UInteger, Optional lindex As Object = Nothing, Optional _label_properties As VDFTypes.LabelProperties = Nothing)
+    Public Overloads Sub _install_protective_device_rcd(node As ElectricalOMCommon.element, index As UInteger, side As VDFTypes.FeederSide, _offset As UInteger, Optional lindex As Object = Nothing, Optional _label_properties As VDFTypes.LabelProperties = Nothing)
         ' Nothing is installed unless use_rcd is set.
         If node.use_rcd Then
             Dim dev As VDFTypes.RCD = _rcd_device_from_node(node)

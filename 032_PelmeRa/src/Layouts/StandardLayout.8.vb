@@ -62,10 +62,10 @@ Namespace Layouts
             ci = _circuits_container_index_and_offset(feeder, _index, _index_offset)
             Dim ci1 = ci
             who._ways = CType(Array.CreateInstance(GetType(gPoint()), way_count), gPoint()())
-            conductor = Functions._find_element_from_way(ci, _index_offset, Atoms)
+            conductor = PelmeRa.Groups.Functions._find_element_from_way(ci, _index_offset, Atoms)
             If (conductor Is Nothing) Then
                 ci = ci1
-                conductor = Functions._find_element_from_way(ci, _index_offset, AllSwitchboards)
+                conductor = PelmeRa.Groups.Functions._find_element_from_way(ci, _index_offset, AllSwitchboards)
             End If
             If (conductor IsNot Nothing) Then
                 Dim chg = CType(ci - ci1, Integer)

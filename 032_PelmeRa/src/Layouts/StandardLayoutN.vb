@@ -39,14 +39,14 @@ Namespace Layouts
         ''' Must attach exactly the handlers that _disconnect_handlers removes, so that a disconnect
         ''' followed by a connect never leaves a handler attached twice.
         ''' </summary>
-        Public Overrides Sub _connect_handlers()
+        Public Overridable Sub _connect_handlers()
             MyBase._connect_handlers()
             AddHandler Me.Atoms.Resized, AddressOf Resize
             AddHandler Me.Atoms.Added, AddressOf Me.ResetConnectionsHandler
             AddHandler Me.Atoms.Removed, AddressOf Me.ResetConnectionsHandler
             AddHandler CType(_source, FeederOM).Repositioned, AddressOf _ways_repositioned_handler
         End Sub
-        Public Overrides Sub _disconnect_handlers()
+        Public Overridable Sub _disconnect_handlers()
             MyBase._disconnect_handlers()
             RemoveHandler Me.Atoms.Resized, AddressOf Resize
             RemoveHandler Me.Atoms.Added, AddressOf Me.ResetConnectionsHandler
@@ -77,7 +77,7 @@ Namespace Layouts
         ''' <summary>
         ''' Connections are reset only after the restore, so they reflect the restored state.
         ''' </summary>
-        Public Overridable Sub Restore(ByVal container_index As UInteger, _
+        Public Overridable Overloads Sub Restore(ByVal container_index As UInteger, _
                                         ByVal index As UInteger, _
                                         Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
             Internal._restore(container_index, index)

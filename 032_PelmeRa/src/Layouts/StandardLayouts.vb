@@ -7,7 +7,7 @@ Imports PelmeRa.Misc
 
 Namespace Layouts
 
-Partial Public MustInherit Class StandardLayout(Of SourceType As {FeederOM, New})
+Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
     Inherits BasicLayout(Of SourceType)
     Public Overrides Sub _CollapseNoLayout(ByVal index As UInt32)
         Dim ck As CircuitOM = _circuit(index)
@@ -21,7 +21,7 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {FeederOM, New}
 End Class
 
 <Serializable()> _
-Partial Public MustInherit Class DistributionCircuit(Of SourceType As {FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
+Partial Public MustInherit Class DistributionCircuit(Of SourceType As {Class, FeederOM, New}, ContainerType As {BasicContainer(Of CircuitOM), New})
     Inherits StandardLayout(Of SourceType)
 
     Public Overrides Sub GetObjectData(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)

@@ -157,13 +157,13 @@ Namespace Layouts
             MyBase.New(source_kind)
             ' The board starts as an extension only when SkipExtensionForImportSpeed is off. "True
             ' And" does not change the result.
-            __acting_extension = True And Not Functions.SkipExtensionForImportSpeed
+            __acting_extension = True And Not ElectricalOMCommon.Functions.SkipExtensionForImportSpeed
         End Sub
 
         Public Sub New(ByVal source_kind As String,
                        ByVal T1 As Relative)
             MyBase.New(source_kind, T1)
-            __acting_extension = True And Not Functions.SkipExtensionForImportSpeed
+            __acting_extension = True And Not ElectricalOMCommon.Functions.SkipExtensionForImportSpeed
         End Sub
 
         Public Sub New(ByVal cp As BaseExtensionSwitchboard(Of SourceType, ContainerType))

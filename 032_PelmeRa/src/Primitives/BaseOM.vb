@@ -8,6 +8,9 @@ Namespace Primitives
 Public Interface BaseOM
     Inherits ExposedOM, ComparableBaseOM
 
+    ''' <summary>The element's position (its Origin), so that element(False) reads and sets it.</summary>
+    Default Property Indexer(hspot As Boolean) As MiviTro.Geometry.gPoint
+
     ''' <summary>
     ''' The optional _post_op argument makes Layer an indexed property. Omitting it passes False.
     ''' </summary>
@@ -43,7 +46,6 @@ Public Interface BaseOM
     ''' _pCallback is a nested delegate type, so implementers are not required to provide it.
     ''' </summary>
     Delegate Sub _pCallback()
-    Sub _Defaults()
     WriteOnly Property QuickDisplacement As Object
 End Interface
 End Namespace

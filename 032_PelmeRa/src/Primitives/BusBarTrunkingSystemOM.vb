@@ -8,8 +8,8 @@ Public Interface BusBarTrunkingSystemOM
     Sub _label_downstream_sections()
     Sub _label_section(ByVal _new_section As BusBarTrunkingSectionOM)
     Function _prepare_new_section_node() As ElectricalOMCommon.db
-    Sub _place_existing_trunk_tentatively(_gp As gPoint)
-    Sub _place_new_trunk_tentatively(_gp As gPoint)
+    Sub _place_existing_trunk_tentatively(_gp As MiviTro.Geometry.gPoint)
+    Sub _place_new_trunk_tentatively(_gp As MiviTro.Geometry.gPoint)
     Sub _place_trunk(_trunk As BusBarTrunkingSectionOM)
     Sub _place_trunks()
 

@@ -170,7 +170,7 @@ Public Interface CircuitOM
     Sub _handle_vdgroup_deserialized()
     Property _hidden_for_normal_mode As Boolean
     Function _obtain_clone_with_treenode(circuit As CircuitOM) As CircuitOM
-    Sub _on_vdgroup_deserialized_callback(_list As ExtendedList)
+    Sub _on_vdgroup_deserialized_callback(_list As Groups.ExtendedList)
     Sub _page_post_op()
     Sub _preconnection()
     Function _reference_altitude_level() As Integer
@@ -188,6 +188,14 @@ Public Interface CircuitOM
     Property BoundingBox As Box
     WriteOnly Property c_Origin As gPoint
     Property Conductor(index As UInteger) As ConductorOM
+    Property given_node_for_create_switchboard_for_supply As ElectricalOMCommon.Tree.TreeNode
+    Property Swapped As Boolean
+    Property RequiresDevicesInstallation As Boolean
+    Property Collapsed As Boolean
+    Property UndergoingReplacement As Boolean
+    Property Disposed As Boolean
+    ''' <summary>The circuit's conductor at index, so that circuit(index) reads it.</summary>
+    Overloads Default ReadOnly Property Indexer(index As UInteger) As ConductorOM
     ReadOnly Property ConductorExtent As Double
     Property coord As Elements.IntRef()
     Property coord_no_order As Elements.IntRef()

@@ -7,6 +7,8 @@ Public Interface ComparableBaseOM
     Inherits IComparable(Of ComparableBaseOM)
 
     Sub _check_undo()
+    Property _undo_active As Boolean
+    Property coord As Elements.IntRef()
     ''' <summary>
     ''' A Sub taking a copy to mirror. It is not the DeviceManager _mirror function that returns a
     ''' Type.

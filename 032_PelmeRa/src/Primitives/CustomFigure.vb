@@ -4,7 +4,7 @@ Namespace Primitives
 ''' </summary>
 Public Interface CustomFigure
     Sub SetKind(ByVal kind As String)
-    ReadOnly Property _BoxDB As Box
+    ReadOnly Property _BoxDB As MiviTro.Geometry.Box
     Sub _Defaults()
 End Interface
 End Namespace

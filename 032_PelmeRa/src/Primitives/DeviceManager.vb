@@ -199,7 +199,6 @@ Public Interface DeviceManager
     Function PhaseLabel_2() As String
     Function PhaseLabel_3() As String
     ReadOnly Property _insert_box As Box
-    Sub _presentation_mode_mirror_post_op(_original As CircuitOM)
 
 
 End Interface

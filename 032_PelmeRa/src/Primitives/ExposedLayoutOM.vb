@@ -29,8 +29,6 @@ Public Interface ExposedLayoutOM
     ''' side defaults to FeederSide.One, so clearing devices on side two needs it stated.
     ''' </summary>
     Sub RemoveAllDevices(ByVal index As UInt32, ByVal ph As ElectricalOMCommon.Elements.Phase, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
-    Function clone_for_new_supply() As ExposedLayoutOM
-    Function clone_with_supplies(ByVal group As vdPrimaries.vdGroup, ByVal switchboards As Groups.BasicContainer(Of CircuitOM), ByVal supplies As Groups.BasicContainer(Of CircuitOM), ByVal supplies_indices() As Object, ByVal layout_manager As Groups.Ptr(Of LayoutOM), ByVal layout_manager_index As Groups.Ptr(Of Integer), ByVal layout_manager_supply_index As Groups.Ptr(Of Integer), ByVal active_supply As Groups.Ptr(Of LayoutOM), ByVal active_supply_index As Groups.Ptr(Of Integer), ByVal closed As Groups.Ptr(Of Boolean)) As Object
 
 End Interface
 End Namespace

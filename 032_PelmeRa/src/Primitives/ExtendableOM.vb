@@ -34,6 +34,7 @@ Public Interface ExtendableOM
     Function InstallJunctionBox(ByVal extension_kind As String, ByVal index As UInteger, ByVal _node As ElectricalOMCommon.Tree.TreeNode) As Object
     Function InstallMotorStarter(ByVal extension_kind As String, ByVal index As UInteger, ByVal _node As ElectricalOMCommon.Tree.TreeNode) As Object
     Function InstallTransformer(ByVal extension_kind As String, ByVal index As UInteger, ByVal _node As ElectricalOMCommon.Tree.TreeNode) As Object
+    Sub LayoutFinalCircuit(circuit As CircuitOM, Optional _handle_adjustment As Boolean = True)
     Sub LayoutFinalCircuit(circuit As CircuitOM, index As UInt32, Optional _handle_adjustment As Boolean = True)
 
 End Interface

@@ -15,7 +15,7 @@ Public Interface FeederOM
     ''' Side defaults to FeederSide.One in every member that takes it, so callers using only one
     ''' side can leave it out.
     ''' </summary>
-    Sub Page(db As element, idx As UInt32, incomer As Conductor, description As String, Optional side As FeederSide = FeederSide.One)
+    Sub Page(db As ElectricalOMCommon.db, idx As UInt32, incomer As Conductor, description As String, Optional side As FeederSide = FeederSide.One)
     Sub Restore(idx As UInt32, Optional side As FeederSide = FeederSide.One)
     Sub LayoutDependentFigure(_r As Relative)
     Sub LayoutDependentDevices(Optional side As FeederSide = FeederSide.One)
@@ -71,6 +71,12 @@ Public Interface FeederOM
     Sub HandleSpecialDeviceThree()
     Sub HandleSpecialDeviceTwo()
     Sub HideConductor()
+    Sub IncomerEarthHandler()
+    Sub IncomerConductorHandler(Treenode As ElectricalOMCommon.Tree.TreeNode, index As UInt32, Optional ByRef _label_properties As LabelProperties = Nothing)
+    Sub InstallIncomerConductor()
+    Sub RemoveIncomerConductor()
+    Sub IncomerIsolatorHandler()
+    Sub IncomerSCHandler()
     Sub IncomerEarthHandler(node As Object, index As UInt32)
     Sub IncomerIsolatorHandler(node As ElectricalOMCommon.db, index As UInt32)
     Sub IncomerSCHandler(node As Object, index As UInt32)
@@ -85,7 +91,6 @@ Public Interface FeederOM
     Sub ShowConductor()
     Function Way(ByVal u As UInt16, Optional ByVal side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) As gPoint
     ReadOnly Property ConductorShown As Boolean
-    Property Floating As Boolean
     Property NoInitialLayout As Boolean
 End Interface
 End Namespace

@@ -17,7 +17,7 @@ Namespace Primitives
 ''' figures and layers.
 ''' </summary>
 Public Interface GroupOM
-    Inherits BaseOM
+    Inherits BaseOM, CircuitOM
     Inherits ExposedGroupOM
     ''' <summary>
     ''' The number and the single phase flag come back through the ByRef arguments.
@@ -148,6 +148,10 @@ Public Interface GroupOM
 
     ReadOnly Property ElementFromStore(idx As Integer) As CircuitOM
     Sub _ROrder()
+    Property Floating As Boolean
+    ReadOnly Property Circuits As Groups.BasicContainer(Of CircuitOM)
+    Property Orphaned As Boolean
+    Property Untethered As Boolean
     Sub MakeFloating()
     Sub MakeNonFloating()
 

@@ -105,7 +105,7 @@ Namespace Primitives
 		''' As the Default property, it lets a layout be indexed directly as layout(i), next to the
 		''' parameterless Orientation.
 		''' </summary>
-		Default ReadOnly Property Orientation(index As UInteger) As PelmeRa.Layouts.Algo.Relative
+		ReadOnly Property Orientation(index As UInteger) As PelmeRa.Layouts.Algo.Relative
 
 		Sub _resize_graphic(u As UInteger)
 		Sub _resize_graphic_extended()
@@ -210,6 +210,7 @@ Namespace Primitives
 		''' _pairs is ByRef, so the implementation may replace the caller's list reference rather
 		''' than only fill it. By default it covers side One with _inclusive False.
 		''' </summary>
+		Function _obtain_managed_dbs(_atoms As Groups.BasicContainer(Of CircuitOM), _switchboards As Groups.BasicContainer(Of CircuitOM), ByRef _pairs As List(Of PelmeRa.Layouts.Algo.Triplet), _inclusive As Boolean, _offset As UInteger) As IEnumerable(Of CircuitOM)
 		Function _obtain_managed_dbs(ByRef _pairs As List(Of PelmeRa.Layouts.Algo.Triplet),
 								 Optional _side As VDFTypes.FeederSide = VDFTypes.FeederSide.One,
 								 Optional _inclusive As Boolean = False) As IEnumerable(Of CircuitOM)

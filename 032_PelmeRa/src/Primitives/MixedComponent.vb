@@ -39,8 +39,9 @@ Namespace Primitives
 		''' Unlike _BigBox, it can be asked for a given side, which defaults to One.
 		''' </summary>
 		ReadOnly Property _BigBoxQ(Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One) As Box
-     Sub _layout_(container_index As UInt32, elements As WaysContainer(Of CircuitOM), pX As Double, pY As Double)
+     Sub _layout_(container_index As UInt32, elements As Groups.WaysContainer(Of CircuitOM), pX As Double, pY As Double)
      Sub _make_same_ecs(_feeder As VDFTypes.BaseShape, Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
+     Sub _place_extension(u As UInt32, Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
      Sub _place_extension(_feeder As VDFTypes.BaseShape, u As UInt32, Optional side As VDFTypes.FeederSide = VDFTypes.FeederSide.One)
 
 	End Interface

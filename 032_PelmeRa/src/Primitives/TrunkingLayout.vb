@@ -26,12 +26,11 @@ Namespace Primitives
         Sub _place_trunk(_trunk As BusBarTrunkingSectionOM)
 
         Sub _place_trunks()
-        Function _condition_for_clear_way(_kc As CircuitOM) As Boolean
         Sub _place_existing_trunk_tentatively(_gp As gPoint)
         Sub _place_new_trunk_tentatively(_gp As gPoint)
         Sub _place_trunk_tentatively(_gp As gPoint)
         Property TentativeTrunk As VDFTypes.BusBarTrunkingSection
-        Property TentativeTrunkDependents As vdGroup
+        Property TentativeTrunkDependents As MiviTro.Professional.vdPrimaries.vdGroup
         ReadOnly Property TentativeTrunkOrientation As TrunkOrientation
 
     End Interface

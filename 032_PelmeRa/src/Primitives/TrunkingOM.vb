@@ -38,7 +38,6 @@ Namespace Primitives
         Property TentativeTrunk() As BusBarTrunkingSection
 
         Property TentativeTrunkDependents() As vdGroup
-        Function _trunks_available_from_orientation() As List(Of TrunkOrientation)
 
     End Interface
 

@@ -16,7 +16,7 @@ Namespace VDFTypes
     ''' </summary>
     <Serializable()> Public Class BaseShape
         Inherits vdShape
-        Implements ISerializable, UIEvents
+        Implements ISerializable, UIEvents, GraphicOM
 
 #Region "Events"
         <NonSerialized()> Public Event Clicked(_click As Click, shape As BaseShape)
@@ -175,7 +175,7 @@ Namespace VDFTypes
             _write_label(info, "_label_two", _label_two)
         End Sub
 
-        Public Overridable Overloads Function Clone() As BaseShape
+        Public Overridable Overloads Function Clone() As BaseShape Implements GraphicOM.Clone
             Return New BaseShape(Me)
         End Function
 #End Region
@@ -693,11 +693,11 @@ Namespace VDFTypes
 #End Region
 
 #Region "Grips and mouse"
-        Public Overridable Overloads Sub DrawGrips()
+        Public Overridable Overloads Sub DrawGrips() Implements GraphicOM.DrawGrips
             RootContainer._MouseOverFigure = Me
         End Sub
 
-        Public Overridable Overloads Function DrawGrips(gp As gPoint) As Object()
+        Public Overridable Overloads Function DrawGrips(gp As gPoint) As Object() Implements GraphicOM.DrawGrips
             DrawGrips()
             Return {GripSelection.Element, Nothing}
         End Function
@@ -706,7 +706,7 @@ Namespace VDFTypes
             DrawGrips()
         End Sub
 
-        Public Overridable Sub RemoveGrips()
+        Public Overridable Sub RemoveGrips() Implements GraphicOM.RemoveGrips
             If RootContainer._MouseOverFigure Is Me Then RootContainer._MouseOverFigure = Nothing
         End Sub
 

@@ -141,7 +141,7 @@ Namespace VDFTypes
 			_make_inserts_same_scale(_insert, _other_feeder._insert)
 		End Sub
 
-		Public Overrides WriteOnly Property Displacement As Object Implements Primitives.DeviceManager.Displacement
+		Public Overridable WriteOnly Property Displacement As Object Implements Primitives.DeviceManager.Displacement
 			Set(value As Object)
 				' The ECS matrix is recorded for undo before the base class moves the symbol.
 				_check_undo_ecs_matrix()
@@ -485,11 +485,11 @@ Namespace VDFTypes
 		''' ToList gives a snapshot of the connection points, so later changes to the collection do
 		''' not affect an enumeration in progress.
 		''' </summary>
-		Public Overrides Function GetEnumerator() As IEnumerator
+		Public Overridable Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
 			Return _devices._connections.ToList().GetEnumerator()
 		End Function
 
-		Public Overrides Function GetEnumerator_() As IEnumerator(Of gPoint)
+		Public Overridable Function GetEnumerator_() As IEnumerator(Of gPoint) Implements IEnumerable(Of gPoint).GetEnumerator
 			Return _devices._connections.ToList().GetEnumerator()
 		End Function
 

@@ -113,7 +113,7 @@ Partial Public Class CustomFeeder
         Return Matrix.Identity
     End Function
 
-    Public Overrides Sub _preparations_label_two(oldboxHeight As Double)
+    Public Overridable Sub _preparations_label_two(oldboxHeight As Double)
         If _label_two Is Nothing Then Return
         _insert.Update()
         Dim _target As gPoint = Nothing
@@ -338,7 +338,7 @@ Partial Public Class CustomFeeder
         Return _bounding_box()
     End Function
 
-    Protected Overridable Sub _redo_label_internal(_label_rectangle As Primitives.LabelRectangle, _old_label_one As MiviTro.Professional.vdFigures.vdMText,
+    Protected Overridable Sub _redo_label_internal(_label_rectangle As VDFTypes.LabelRectangle, _old_label_one As MiviTro.Professional.vdFigures.vdMText,
                                                           _action As Action(Of System.String))
         _check_undo()
 

@@ -5,7 +5,6 @@ Imports MiviTro.Professional.vdObjects
 Imports MiviTro.Geometry
 Imports MiviTro.Render
 Imports Wintellect.PowerCollections
-Imports PelmeRa.Primitives.DeviceManager
 Imports PelmeRa.Primitives.Collection
 Imports MiviTro.Serialize
 Imports PelmeRa.Managers
@@ -549,7 +548,7 @@ Partial Public Class FeederPair
     End Property
 
 
-    Public Overrides Property ExtensionCable(ByVal u As UInt32, Optional side As FeederSide = FeederSide.One) As MiviTro.Professional.vdObjects.PolyLine
+    Public Overrides Property ExtensionCable(ByVal u As UInt32, Optional side As FeederSide = FeederSide.One) As VDFTypes.PolyLine
 
         Get
             If side = FeederSide.One Then
@@ -559,7 +558,7 @@ Partial Public Class FeederPair
                 Return _extension_cables_b(u)
             End If
         End Get
-        Set(ByVal value As MiviTro.Professional.vdObjects.PolyLine)
+        Set(ByVal value As VDFTypes.PolyLine)
             _check_undo()
             If side = FeederSide.One Then
                 MyBase.ExtensionCable(u, FeederSide.One) = value

@@ -160,7 +160,7 @@ Namespace VDFTypes
         ''' As throughout this class, every side value other than FeederSide.One selects the second
         ''' side.
         ''' </summary>
-        Public Overrides Function Ways(Optional ByVal _side As FeederSide = 0) As VDFTypes.MixedFeeder.Collection
+        Public Overrides Function Ways(Optional ByVal _side As FeederSide = 0) As VDFTypes.Collection
             Select Case _side
                 Case FeederSide.One
                     Return MyBase.Ways(_side)

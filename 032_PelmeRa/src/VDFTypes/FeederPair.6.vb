@@ -523,7 +523,7 @@ Partial Public Class FeederPair
         Next
     End Sub
 
-    Public Overridable Sub _reposition_conductor_extensions(Optional side As FeederSide = FeederSide.One)
+    Public Overridable Overloads Sub _reposition_conductor_extensions(Optional side As FeederSide = FeederSide.One)
         _check_undo()
 
         If side = FeederSide.One Then

@@ -217,7 +217,7 @@ Namespace VDFTypes
                 _sa._set_color(c, False)
             Next
         End Sub
-        Public Overrides Sub _set_way_color(color As Color, index As Integer, number As Integer, Optional side As PelmeRa.FeederSide = PelmeRa.FeederSide.One)
+        Public Overrides Sub _set_way_color(color As Color, index As Integer, number As Integer, Optional side As PelmeRa.VDFTypes.FeederSide = PelmeRa.VDFTypes.FeederSide.One)
 
             ' Side one is handled by the base and this method returns at once.
             If side = FeederSide.One Then

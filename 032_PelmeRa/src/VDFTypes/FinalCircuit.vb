@@ -533,7 +533,7 @@ Namespace VDFTypes
 
     End Sub
 
-    Public Overrides Sub _preparations_label_two(ByVal oldboxHeight As Double)
+    Public Overridable Sub _preparations_label_two(ByVal oldboxHeight As Double)
         ' Skipped in manual mode, so a label the user has moved keeps its position.
         If _label_two IsNot Nothing AndAlso Not LabelTwoManualMode _
             AndAlso _insert IsNot Nothing Then 'this is for the rectifyier                

@@ -11,7 +11,7 @@ Namespace VDFTypes
 ''' </summary>
 <Serializable()>
 Public Class LabelRectangleNeutral
-    Inherits Primitives.LabelRectangle
+    Inherits VDFTypes.LabelRectangle
     Implements ISerializable
 
     ''' <summary>

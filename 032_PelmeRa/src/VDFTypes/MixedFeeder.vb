@@ -73,7 +73,7 @@ Namespace VDFTypes
             MyBase.New(info, context)
             ' When this is set, the extension arrays are neither restored nor created and stay
             ' Nothing.
-            If Functions.BetaVersionOldOpening Then
+            If ElectricalOMCommon.Functions.BetaVersionOldOpening Then
                 Exit Sub
             End If
             ' Only entries present in the stream are read, so data saved without these fields
@@ -447,7 +447,7 @@ Namespace VDFTypes
         End Sub
 
 
-        Public Sub _layout_(container_index As UInt32, elements As WaysContainer(Of CircuitOM), pX As Double, pY As Double) Implements MixedComponent._layout_, Primitives.MixedComponent._layout_
+        Public Sub _layout_(container_index As UInt32, elements As WaysContainer(Of CircuitOM), pX As Double, pY As Double) Implements MixedComponent._layout_
             Call _check_undo()
 
             Dim vBox As Box = _BigBox

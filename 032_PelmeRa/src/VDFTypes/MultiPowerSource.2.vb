@@ -11,7 +11,7 @@ Imports System.Text
 Namespace VDFTypes
     Partial Public Class MultiPowerSource
         Inherits FeederPair
-        Implements MultiSource, Serialization.ISerializable
+        Implements MultiSource, Runtime.Serialization.ISerializable
 
         Public _side_b_visible As vdFigure.VisibilityEnum = vdFigure.VisibilityEnum.Visible
 
@@ -98,7 +98,7 @@ Namespace VDFTypes
         ''' Version 1 streams already hold IncomerArrangement instances, so no conversion callback
         ''' is attached here.
         ''' </summary>
-        Protected Sub _DESERIALIZE_DEVICES_1(info As Serialization.SerializationInfo)
+        Protected Sub _DESERIALIZE_DEVICES_1(info As Runtime.Serialization.SerializationInfo)
             _devices_b = info.GetValue("_devices_b", GetType(IncomerArrangement))
             _conductor_extensions_b = info.GetValue("_conductor_extensions_b", GetType(IncomerArrangement))
             _external_devices_b = info.GetValue("_external_devices_b", GetType(IncomerArrangement))
@@ -108,7 +108,7 @@ Namespace VDFTypes
         ''' Version 0 streams hold LayoutDependentArrangement instances; each one is converted in
         ''' its Deserialized callback, once its contents are available.
         ''' </summary>
-        Protected Sub _DESERIALIZE_DEVICES_0(info As Serialization.SerializationInfo)
+        Protected Sub _DESERIALIZE_DEVICES_0(info As Runtime.Serialization.SerializationInfo)
             _devices_b = info.GetValue("_devices_b", GetType(LayoutDependentArrangement))
             _conductor_extensions_b = info.GetValue("_conductor_extensions_b", GetType(LayoutDependentArrangement))
             _external_devices_b = info.GetValue("_external_devices_b", GetType(LayoutDependentArrangement))
@@ -258,14 +258,14 @@ Namespace VDFTypes
             info.AddValue("_serialize_version_switchboard", 1)
         End Sub
 
-        Protected Sub _DESERIALIZE_COUPLED_DEVICES_1(info As Serialization.SerializationInfo)
+        Protected Sub _DESERIALIZE_COUPLED_DEVICES_1(info As Runtime.Serialization.SerializationInfo)
             _coupled_devices_a = info.GetValue("_coupled_devices_a", GetType(ReversibleArrangement))
             _coupled_devices_b = info.GetValue("_coupled_devices_b", GetType(ReversibleArrangement))
             _connect_handlers()
             AddHandler _coupled_devices_a.Deserialized, AddressOf _deserialized_callback_coupled_devices_a
             AddHandler _coupled_devices_b.Deserialized, AddressOf _deserialized_callback_coupled_devices_b
         End Sub
-        Protected Sub _DESERIALIZE_COUPLED_DEVICES_0(info As Serialization.SerializationInfo)
+        Protected Sub _DESERIALIZE_COUPLED_DEVICES_0(info As Runtime.Serialization.SerializationInfo)
             _coupled_devices_a = info.GetValue("_coupled_devices_a", GetType(LayoutDependentArrangement))
             _coupled_devices_b = info.GetValue("_coupled_devices_b", GetType(LayoutDependentArrangement))
             _connect_handlers()
@@ -273,7 +273,7 @@ Namespace VDFTypes
             AddHandler _coupled_devices_b.Deserialized, AddressOf _deserialized_callback_coupled_devices_b_0
         End Sub
 
-        Public Sub New(info As Serialization.SerializationInfo, context As Serialization.StreamingContext)
+        Public Sub New(info As Runtime.Serialization.SerializationInfo, context As Runtime.Serialization.StreamingContext)
             MyBase.New(info, context)
             Dim _serialize_version_switchboard As UInteger = 0
             ' Older streams have no version key; GetValue then throws, and the stream is treated

@@ -15,7 +15,7 @@ Namespace VDFTypes
   ''' bounding box is near zero, then placed by its origin. The tiny offset _O runs along y when the
   ''' horizontal X projection is zero, and along x otherwise.
   ''' </summary>
-  Public Shared Sub _draw_ways(_r As Algo.Relative, _ways As Collection, sourcebox As Box, IsConnection As Boolean, Phase As Integer)
+  Public Shared Overloads Sub _draw_ways(_r As Algo.Relative, _ways As Collection, sourcebox As Box, IsConnection As Boolean, Phase As Integer)
    Dim r = Algo._horizontal.ProjectX(1)
    Dim pY = Algo._horizontal.ProjectY(1)
    Dim hdyn As gPoint = Algo._horizontal._dyn(sourcebox)

@@ -5,7 +5,6 @@ Imports PelmeRa.Labels
 Imports PelmeRa.Layouts
 Imports PelmeRa.Primitives
 Imports PelmeRa.Primitives.CollabTools
-Imports PelmeRa.Primitives.UIEvents
 Imports PelmeRa.VDFTypes
 Imports PelmeRa.Layouts.Algo
 Imports RowCol = System.Int32
@@ -116,7 +115,7 @@ Partial Public Class MultiPowerSource
 #End Region
 
 #Region "Explode Ways"
-    Protected Overrides Sub _explode_ways_side_b(e As vdEntities)
+    Protected Overrides Sub _explode_ways_side_b(e As MiviTro.Professional.vdCollections.vdEntities)
 
 
     End Sub

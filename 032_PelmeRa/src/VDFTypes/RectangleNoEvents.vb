@@ -9,7 +9,7 @@ Namespace VDFTypes
 ''' </summary>
 <Serializable()>
 Public Class RectangleNoEvents
-    Inherits Primitives.Rectangle
+    Inherits VDFTypes.Rectangle
     Implements ISerializable
 
 #Region "Serialization"
@@ -34,7 +34,7 @@ Public Class RectangleNoEvents
 
     End Sub
 
-    Public Sub New(cp As Primitives.Rectangle)
+    Public Sub New(cp As VDFTypes.Rectangle)
         MyBase.New(cp)
     End Sub
 

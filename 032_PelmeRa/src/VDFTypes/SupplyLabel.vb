@@ -10,7 +10,7 @@ Namespace VDFTypes
 ''' </summary>
 <Serializable()>
 Public Class SupplyLabel
-    Inherits Primitives.LabelRectangle
+    Inherits VDFTypes.LabelRectangle
     Implements ISerializable
 
 #Region "Serialization"

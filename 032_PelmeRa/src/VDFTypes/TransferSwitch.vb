@@ -1,4 +1,4 @@
-Imports PelmeRa.Primitives.UIEvents
+Imports PelmeRa.Primitives
 Imports PelmeRa.Layouts
 Imports MiviTro.Geometry
 Imports MiviTro.Professional

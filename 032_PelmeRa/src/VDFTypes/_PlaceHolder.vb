@@ -38,7 +38,7 @@ Public Class _PlaceHolder
     ''' Label one's position is worked out in drawing coordinates and then mapped back into the
     ''' shape's own coordinates. TransformBy is applied to _b itself, not to a copy.
     ''' </summary>
-    Protected Overrides Function _label_one_insertion_point_sanitized(_b As Geometry.Box) As Geometry.gPoint
+    Protected Overridable Function _label_one_insertion_point_sanitized(_b As Geometry.Box) As Geometry.gPoint
         Dim local_matrix = _inner_ecs() * _outer_ecs()
         Dim _label_box As New Geometry.Box(_label_one.BoundingBox)
 
