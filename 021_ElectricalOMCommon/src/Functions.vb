@@ -153,7 +153,7 @@ Public Module Functions
 
     Public Function DataDirectory() As String
 
-        Dim d = Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\GARVAVIK Ltd\ElectricalOM").FullName & "\"
+        Dim d = Directory.CreateDirectory(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "GARVAVIK Ltd", "ElectricalOM")).FullName & Path.DirectorySeparatorChar
 
         Return d
     End Function
@@ -255,7 +255,7 @@ Public Module Functions
     End Sub
 
     <System.Runtime.CompilerServices.Extension()>
-    Public Sub SetXElementValue(_Xelement As XElement, Attribute As String, ByRef param As Object, value As Object, Optional createNewAttr As Boolean = True)
+    Public Sub SetXElementValue(_Xelement As XElement, Attribute As String, Optional ByRef param As Object = Nothing, Optional value As Object = Nothing, Optional createNewAttr As Boolean = True)
         Functions.SetCulture()
         If _Xelement IsNot Nothing Then
             If _Xelement.Attribute(Attribute) Is Nothing Then
@@ -361,7 +361,7 @@ Public Module Functions
 
     End Function
 
-    Public Function ReportLicenseLabel(Regulation As String, MULTILINE As Boolean) As String
+    Public Function ReportLicenseLabel(Regulation As String, Optional MULTILINE As Boolean = False) As String
 
         If getReports_hide_footerFromRegistry() Then
 

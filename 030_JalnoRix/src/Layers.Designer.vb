@@ -228,7 +228,7 @@ Partial Class Layers
         Me.VdLineWeightCombo1.Size = New System.Drawing.Size(242, 21)
         Me.VdLineWeightCombo1.TabIndex = 7
         Me.VdLineWeightCombo1.TextColor = System.Drawing.Color.Black
-        Me.VdLineWeightCombo1.UserLineWeight = MiviTro.Professional.Constants.VdConstLineWeight.vdLnWt000
+        Me.VdLineWeightCombo1.UserLineWeight = MiviTro.Professional.Constants.VdConstLineWeight.LW_0
         '
         'Label1
         '
@@ -309,7 +309,7 @@ Partial Class Layers
         Me.VdLineWeightCombo2.Size = New System.Drawing.Size(242, 21)
         Me.VdLineWeightCombo2.TabIndex = 12
         Me.VdLineWeightCombo2.TextColor = System.Drawing.Color.Black
-        Me.VdLineWeightCombo2.UserLineWeight = MiviTro.Professional.Constants.VdConstLineWeight.vdLnWt000
+        Me.VdLineWeightCombo2.UserLineWeight = MiviTro.Professional.Constants.VdConstLineWeight.LW_0
         '
         'Layers
         '

@@ -74,7 +74,7 @@ Public Class Layers
         xProp3.PropValue = l.Name
         l.XProperties.AddItem(xProp3)
 
-        l.XProperties("PrintWeight") = MiviTro.Professional.Constants.VdConstLineWeight.vdLnWt040
+        l.XProperties("PrintWeight") = MiviTro.Professional.Constants.VdConstLineWeight.LW_40
         l.XProperties("PrintColor") = New vdColor(Color.Black)
 
         l.PenColor.SystemColor = color
@@ -111,7 +111,7 @@ Public Class Layers
         l.XProperties.AddItem(xProp3)
 
         l.PenColor.SystemColor = color
-        l.XProperties("PrintWeight") = MiviTro.Professional.Constants.VdConstLineWeight.vdLnWt040
+        l.XProperties("PrintWeight") = MiviTro.Professional.Constants.VdConstLineWeight.LW_40
         l.XProperties("PrintColor") = New vdColor(Color.Black)
 
         ' ParentName must name an existing layer; otherwise parent is Nothing and parent.Label

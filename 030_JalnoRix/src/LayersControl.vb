@@ -55,9 +55,9 @@ Public Class LayersControl
         TextRenderer.DrawText(e.Graphics, "         " + text, e.Font, New Point(x, y), e.ForeColor)
         ' The swatch is sized from the control height. At height 23, CInt(11.5) gives a 12-pixel
         ' outline and CInt(10.5) gives a 10-pixel fill.
-        e.Graphics.DrawRectangle(Pens.Black, New Rectangle(New Point(x, y), New Size(CInt(Me.Height / 2), CInt(Me.Height / 2))))
+        e.Graphics.DrawRectangle(Pens.Black, New Rectangle(New Point(x, y), New Drawing.Size(CInt(Me.Height / 2), CInt(Me.Height / 2))))
         Using br As New SolidBrush(l.PenColor.SystemColor)
-            e.Graphics.FillRectangle(br, New Rectangle(New Point(x + 1, y + 1), New Size(CInt(Me.Height / 2 - 1), CInt(Me.Height / 2 - 1))))
+            e.Graphics.FillRectangle(br, New Rectangle(New Point(x + 1, y + 1), New Drawing.Size(CInt(Me.Height / 2 - 1), CInt(Me.Height / 2 - 1))))
         End Using
     End Sub
     Public Function GetPageSize() As String

@@ -149,7 +149,7 @@ Partial Public Class LayersTree
         labelprop.PropValue = l.Name
         l.XProperties.AddItem(labelprop)
 
-        l.XProperties("PrintWeight") = VdConstLineWeight.LnWt000
+        l.XProperties("PrintWeight") = VdConstLineWeight.LW_0
         l.XProperties("PrintColor") = New vdColor(Color.Gray)
         l.XProperties("FrameName") = "_frame_box_" & ElectricalOMCommon.Functions.getGUID(False)
         l.XProperties("DocNo") = ""
@@ -213,7 +213,7 @@ Partial Public Class LayersTree
         pageprop.Name = "Page"
         pageprop.PropValue = 0
         l.XProperties.AddItem(pageprop)
-        l.XProperties("PrintWeight") = VdConstLineWeight.LnWt030
+        l.XProperties("PrintWeight") = VdConstLineWeight.LW_30
         l.XProperties("PrintColor") = New vdColor(Color.Black)
         l.XProperties("DocNo") = ""
         l.XProperties("SheetNo") = ""

@@ -334,7 +334,7 @@ Partial Public Class LayersTree
                 End While
             End If
 
-            b = Library.getDefaultFrameBlock(getFrameStyleName(l)).Clone
+            b = Library.getDefaultFrameBlock(getFrameStyleName(l)).Clone(Nothing)
             Dim n As String = getFrameName(l)
             Dim bb As vdBlock = ActiveDoc.Blocks.FindName(n)
 
@@ -380,7 +380,7 @@ Partial Public Class LayersTree
                 Next
 
                 For Each oe In oldenties
-                    b.Entities.Add(oe.Clone)
+                    b.Entities.Add(oe.Clone(Nothing))
                 Next
                 b.Update()
 

@@ -30,21 +30,21 @@ Public Class Plan3DViewer
     ''' </summary>
     Private Sub ToolStripButton1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton1.Click
         Me.CheckBox1.Checked = False
-        Me.Plan3D.ActiveDoc.PerspectiveMod = MiviTro.Render.vdRender.VdConstPerspectiveMod.Normal
+        Me.Plan3D.ActiveDoc.PerspectiveMod = MiviTro.Render.vdRender.VdConstPerspectiveMod.PerspectOFF
         Me.SplitContainer1.Panel1Collapsed = True
         MiviTro.Professional.ActionUtilities.vdCommandAction.View3D_VISE(Me.Plan3D.ActiveDoc)
     End Sub
 
     Private Sub ToolStripButton2_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton2.Click
         Me.CheckBox1.Checked = False
-        Me.Plan3D.ActiveDoc.PerspectiveMod = MiviTro.Render.vdRender.VdConstPerspectiveMod.Normal
+        Me.Plan3D.ActiveDoc.PerspectiveMod = MiviTro.Render.vdRender.VdConstPerspectiveMod.PerspectOFF
         Me.SplitContainer1.Panel1Collapsed = True
         MiviTro.Professional.ActionUtilities.vdCommandAction.View3D_VFront(Me.Plan3D.ActiveDoc)
     End Sub
 
     Private Sub ToolStripButton3_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton3.Click
         Me.CheckBox1.Checked = False
-        Me.Plan3D.ActiveDoc.PerspectiveMod = MiviTro.Render.vdRender.VdConstPerspectiveMod.Normal
+        Me.Plan3D.ActiveDoc.PerspectiveMod = MiviTro.Render.vdRender.VdConstPerspectiveMod.PerspectOFF
         Me.SplitContainer1.Panel1Collapsed = True
         MiviTro.Professional.ActionUtilities.vdCommandAction.View3D_VTop(Me.Plan3D.ActiveDoc)
     End Sub
@@ -56,7 +56,7 @@ Public Class Plan3DViewer
         If Me.CheckBox1.Checked Then
             Me.Plan3D.WalkThrough()
         Else
-            Me.Plan3D.ActiveDoc.PerspectiveMod = MiviTro.Render.vdRender.VdConstPerspectiveMod.Normal
+            Me.Plan3D.ActiveDoc.PerspectiveMod = MiviTro.Render.vdRender.VdConstPerspectiveMod.PerspectOFF
         End If
     End Sub
 

@@ -71,7 +71,7 @@ Partial Public Class PlanDesign
                 Dim gripAction = DirectCast(action, CmdMoveGripPoints)
                 ' Highlights the symbol within 10 pixels of the cursor while grips are dragged.
                 ' Wire lines are excluded, so only symbols can be picked out as wire ends.
-                Dim FigureFromPoint As vdPrimaries.vdFigure = ActiveDoc.Model.GetEntityFromPoint(gripAction.GdiMousePos, 10, True, )
+                Dim FigureFromPoint As vdPrimaries.vdFigure = ActiveDoc.Model.GetEntityFromPoint(gripAction.GdiMousePos, 10, True)
                 If Not (FigureFromPoint Is Nothing) Then
                     If TypeOf (FigureFromPoint) Is GeneralSymbol And Not TypeOf (FigureFromPoint) Is WireLine Then
                         Dim selection As New vdSelection
@@ -219,7 +219,7 @@ Partial Public Class PlanDesign
             If WiringProperties.CheckBoxCurved.Checked Then
                 apoly.SPlineFlag = VdConstSplineFlag.SFlagFITTING
             Else
-                apoly.SPlineFlag = VdConstSplineFlag.SFlagNONE
+                apoly.SPlineFlag = VdConstSplineFlag.SFlagSTANDARD
             End If
             apoly.Update()
             Dim c As WireLine = WiringProperties.getWire(oldinsert, tekst, DirectCast(apoly.Clone(ActiveDoc), vdFigures.vdPolyline), scir.getGroupName)
@@ -378,7 +378,7 @@ Partial Public Class PlanDesign
                     lin.Draw(action.Render)
 
                     Dim dm As vdDimension = New vdDimension(ActiveDoc)
-                    dm.dimType = VdConstDimType.dim_Angular3P
+                    dm.dimType = VdConstDimType.dim_Angular
                     dm.AngularType = CType(1, VdConstDimAngularType)
                     dm.PenColor.AlphaBlending = 100
                     dm.DefPoint1 = New gPoint(gP1)

@@ -361,7 +361,7 @@ Partial Public Class PlanDesign
                             ss1.Update()
 
                             Dim gg As gPoints = New gPoints
-                            ss1.IntersectWith(ss, VdConstInters.VdIntersEXTENDBOTH, gg)
+                            ss1.IntersectWith(ss, VdConstInters.VdIntExtendBoth, gg)
 
                             If gg.Count = 1 Then
                                 p(1) = New Vertex(gg(0))

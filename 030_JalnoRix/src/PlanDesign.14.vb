@@ -151,7 +151,7 @@ Partial Public Class PlanDesign
     ''' PushMatrix and PopMatrix must stay paired or later figures are misplaced. ps is shared
     ''' and only its line type changes per figure.
     ''' </summary>
-    Public Sub RenderInsert(ByVal s As vdInsert, ByVal render As vdRender, ByRef cancel As Boolean, ByVal ps As IvdGdiPenStyle)
+    Public Sub RenderInsert(ByVal s As vdInsert, ByVal render As vdRender, ByRef cancel As Boolean, ByVal ps As vdGdiPenStyle)
         render.PushMatrix(s.ECSMatrix)
         For Each fig As vdFigure In s.Block.Entities
             ' Invisible figures, figures on frozen or off layers, and figures with an empty
@@ -329,7 +329,7 @@ Partial Public Class PlanDesign
                 End If
                 ' ByBlock, ByLayer and default line weights resolve to the active layer's
                 ' weight, not the symbol's own layer.
-                If s.LineWeight = VdConstLineWeight.LW_BYBLOCK Or s.LineWeight = VdConstLineWeight.LW_BYLAYER Or s.LineWeight = VdConstLineWeight.LW_BYLWDEFAULT Then
+                If s.LineWeight = VdConstLineWeight.LW_BYBLOCK Or s.LineWeight = VdConstLineWeight.LW_BYLAYER Or s.LineWeight = VdConstLineWeight.LW_DOCUMENTDEFAULT Then
                     LineWeight = ActiveDoc.ActiveLayer.LineWeight
                 Else
                     LineWeight = s.LineWeight
@@ -525,7 +525,7 @@ Partial Public Class PlanDesign
                 End If
 
                 Dim LineWeight As VdConstLineWeight = CType(figuro.LineWeight, VdConstLineWeight)
-                If figuro.LineWeight = VdConstLineWeight.LW_BYBLOCK Or figuro.LineWeight = VdConstLineWeight.LW_BYLAYER Or figuro.LineWeight = VdConstLineWeight.LW_BYLWDEFAULT Then
+                If figuro.LineWeight = VdConstLineWeight.LW_BYBLOCK Or figuro.LineWeight = VdConstLineWeight.LW_BYLAYER Or figuro.LineWeight = VdConstLineWeight.LW_DOCUMENTDEFAULT Then
                     LineWeight = ActiveDoc.ActiveLayer.LineWeight
                 End If
                 Dim pen As New vdGdiPenStyle(penColor.SystemColor, penColor.AlphaBlending)

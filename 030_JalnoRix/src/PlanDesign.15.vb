@@ -80,7 +80,7 @@ Partial Public Class PlanDesign
                     Sp.Add(New Figure(i))
                 End If
             ElseIf TypeOf (i) Is WireLine Then
-                Sp.AddItem(New WireSection(CType(i, vdFigure), SymbolsLibrary), False)
+                Sp.AddItem(New WireSection(CType(i, vdFigure), SymbolsLibrary), False, vdSelection.AddItemCheck.Nochecking)
                 'select group in grid
                 If TabControl1.SelectedTab Is TabPageGroups AndAlso Not UnderGripSelect Then
                     ' UnderSymbolSelect is true only while the matching grid row is selected.
@@ -89,7 +89,7 @@ Partial Public Class PlanDesign
                     UnderSymbolSelect = False
                 End If
             Else
-                Sp.AddItem(New SymbolFigureItem(CType(i, vdFigure), SymbolsLibrary), False)
+                Sp.AddItem(New SymbolFigureItem(CType(i, vdFigure), SymbolsLibrary), False, vdSelection.AddItemCheck.Nochecking)
                 'select group in grid
                 If TabControl1.SelectedTab Is TabPageGroups AndAlso Not UnderGripSelect Then
                     UnderSymbolSelect = True
@@ -447,7 +447,7 @@ Partial Public Class PlanDesign
                     Dim RepositionText As Boolean = True
                     ' A label counts as this room's only if its Space handle points back to this
                     ' polyline. Otherwise a new label is created and linked to it.
-                    If Not space Is Nothing AndAlso Not space.XProperties("Space") Is Nothing AndAlso CType(space.XProperties("Space"), vdHandle) = s.Handle Then
+                    If Not space Is Nothing AndAlso Not space.XProperties("Space") Is Nothing AndAlso CType(space.XProperties("Space"), vdHandle).Equals(s.Handle) Then
                         'existing label
                         If Not space.XProperties("Moved") Is Nothing Then
                             'label moved by user

@@ -103,7 +103,7 @@ Partial Public Class PlanDesign
                     If WiringProperties.CheckBoxCurved.Checked Then
                         poli.SPlineFlag = VdConstSplineFlag.SFlagFITTING
                     Else
-                        poli.SPlineFlag = VdConstSplineFlag.SFlagNONE
+                        poli.SPlineFlag = VdConstSplineFlag.SFlagSTANDARD
                     End If
                     ' With no wiring block set, the wire carries an empty insert instead of
                     ' Nothing.

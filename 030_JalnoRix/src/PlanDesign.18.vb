@@ -26,7 +26,7 @@ Partial Public Class PlanDesign
         Dim isactivelayer As Boolean = pllayer Is ActiveDoc.ActiveLayer
 
         Dim onlyvisiblefunc = Function(layer As vdLayer)
-                                  Return Not pllayer.IsHiddenFor(Me.ActiveDoc, layer)
+                                  Return LayersTree1.LayerShownWithPage(pllayer, layer)
                               End Function
 
         Dim spacefigures As New List(Of SpaceFigure)
@@ -81,7 +81,7 @@ Partial Public Class PlanDesign
             Dim textf As New TextFigure(text)
             textf.PrintSymbolColor = True
             textf.PrintSymbolLineWeight = True
-            text.VerJustify = VdConstVerJust.VerMid
+            text.VerJustify = VdConstVerJust.VdTextVerCen
             text.Layer = rect.Layer
             ' The text starts at the swatch midpoint, so it is moved past the swatch with a 0.15
             ' gap.
@@ -105,7 +105,7 @@ Partial Public Class PlanDesign
             End If
         End If
         Dim pgname = New vdMText(ActiveDoc, pshname, txtbx.MidPoint + New gPoint(0, txtbx.Height / 2 + 0.5), 0.175)
-        pgname.HorJustify = VdConstHorJust.HorCenter
+        pgname.HorJustify = VdConstHorJust.VdTextHorCenter
         pgname.Update()
         ent.Add(pgname)
         txtbx.AddBox(pgname.BoundingBox)

@@ -29,7 +29,7 @@ Partial Public Class PlanDesign
         Dim func As Func(Of vdLayer, Boolean) =
             Function(candidate)
                 If Not UseFrozenState Then Return candidate Is Layer
-                If LayersTree1.GetPageNameOf(candidate) Is LayersTree1.GetPageName Then Return True
+                If LayersTree1.GetPageNameOf(candidate) = LayersTree1.GetPageName Then Return True
                 Return False
             End Function
         Dim wireDescriptionsLines As New Dictionary(Of String, String)

@@ -58,7 +58,7 @@ Partial Public Class PlanDesign
            ExportDoc.FileName = FileName
            ' Custom objects still in the export are saved as plain geometry.
            ExportDoc.ExplodeCustomObjectsOnSave = True
-           ExportDoc.FileProperties.DefaultDrawingCodePage = MiviTro.Render.grTextStyle.VdConstCodePage.Windows1252
+           ExportDoc.FileProperties.DefaultDrawingCodePage = MiviTro.Render.grTextStyle.VdConstCodePage.ansi_1252
 
            For Each primary As vdPrimaries.vdFigure In ActiveDoc.Model.Entities
 
@@ -179,9 +179,9 @@ Partial Public Class PlanDesign
                    ' background under an opaque black foreground.
                    Dim pl_ As vdPrimary = primary.Clone(ExportDoc)
 
-                   CType(pl_, vdFigures.vdPolyline).HatchProperties.FillBkColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.GrayAlpha)
+                   CType(pl_, vdFigures.vdPolyline).HatchProperties.FillBkColor = New vdObjects.vdColor(Color.Gray, 0)
 
-                   CType(pl_, vdFigures.vdPolyline).HatchProperties.FillColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.BlackAlpha)
+                   CType(pl_, vdFigures.vdPolyline).HatchProperties.FillColor = New vdObjects.vdColor(Color.Black, 255)
 
                    CType(pl_, vdFigures.vdPolyline).HatchProperties.Solid2dTransparency = 255
 

@@ -303,9 +303,9 @@ Partial Public Class PlanDesign
             ' The color swatch is a square half the combo's height, with the fill inset by one
             ' pixel. At a height of 22 the border is 11×11 and the fill is 10×10. The four leading
             ' spaces in the text leave room for it.
-            e.Graphics.DrawRectangle(Pens.Black, New Rectangle(textLoc, New Size(CInt(sender.Height / 2), CInt(sender.Height / 2))))
+            e.Graphics.DrawRectangle(Pens.Black, New Rectangle(textLoc, New Drawing.Size(CInt(sender.Height / 2), CInt(sender.Height / 2))))
             Using st As New SolidBrush(lay.PenColor.SystemColor)
-                e.Graphics.FillRectangle(st, New Rectangle(New Point(textLoc.X + 1, textLoc.Y + 1), New Size(CInt(sender.Height / 2 - 1), CInt(sender.Height / 2 - 1))))
+                e.Graphics.FillRectangle(st, New Rectangle(New Point(textLoc.X + 1, textLoc.Y + 1), New Drawing.Size(CInt(sender.Height / 2 - 1), CInt(sender.Height / 2 - 1))))
             End Using
         End If
     End Sub

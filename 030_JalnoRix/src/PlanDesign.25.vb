@@ -242,7 +242,7 @@ Partial Public Class PlanDesign
         point.Y = Math.Abs(point.Y)
         ActiveDoc.CCS_CursorPos()
         Dim fig As vdFigure = Nothing
-        fig = ActiveDoc.Model.GetEntityFromPoint(point, ActiveDoc.GlobalRenderProperties.PickSize)
+        fig = ActiveDoc.Model.GetEntityFromPoint(point, ActiveDoc.GlobalRenderProperties.PickSize, False)
 
         If fig Is Nothing = False Then
             If TypeOf fig Is CustomVDFObjects.Schematic.SchematicContentFigure Then
@@ -286,7 +286,7 @@ Partial Public Class PlanDesign
 #Region "Symbol Context Menu properties"
 
     Private Sub ToolStripMenuItemPropertiesSymbols_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItemPropertiesSymbols.Click
-        Dim selection As vdSelection = _DrawingCommands.GetGripSelection
+        Dim selection As vdSelection = _DrawingCommands.GetGripSelection(False)
         Dim syms_selected As New List(Of BaseSymbol)
         If selection Is Nothing = False AndAlso selection.Count > 0 Then
 

@@ -128,7 +128,7 @@ Partial Public Class PlanDesign
                     Return
                 End If
             Else
-                ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.Complete
+                ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.ON
             End If
         End If
     End Sub
@@ -548,12 +548,7 @@ Partial Public Class PlanDesign
     End Sub
 
     Private Function isPrinting(render As vdRender) As Boolean
-        Return render.Display = MiviTro.Render.vdRender.DisplayMode.Clipboard OrElse
-            render.Display = MiviTro.Render.vdRender.DisplayMode.finalprint OrElse
-            render.Display = MiviTro.Render.vdRender.DisplayMode.Imageprint OrElse
-            render.Display = MiviTro.Render.vdRender.DisplayMode.Layoutprint OrElse
-            render.Display = MiviTro.Render.vdRender.DisplayMode.Modeprint OrElse
-            render.Display = MiviTro.Render.vdRender.DisplayMode.pdfprint OrElse
+        Return render.IsPrinting OrElse
             render.Display = MiviTro.Render.vdRender.DisplayMode.Screen
     End Function
 

@@ -59,16 +59,16 @@ Partial Public Class PlanDesign
                             ' index counts straight segments between stored vertices. The flag is
                             ' restored on both branches below, and undo stays off so neither
                             ' toggle enters the history.
-                            If _poly.SPlineFlag <> VdConstSplineFlag.SFlagNONE Then
+                            If _poly.SPlineFlag <> VdConstSplineFlag.SFlagSTANDARD Then
                                 tmp_spline = _poly.SPlineFlag
                                 ActiveDoc.UndoHistory.PushEnable(False)
-                                _poly.SPlineFlag = VdConstSplineFlag.SFlagNONE
+                                _poly.SPlineFlag = VdConstSplineFlag.SFlagSTANDARD
                                 ActiveDoc.UndoHistory.PopEnable()
                             End If
                             If p IsNot Nothing Then
 
 
-                                Dim i As Integer = _poly.SegmentIndexFromPoint(p)
+                                Dim i As Integer = _poly.SegmentIndexFromPoint(p, MiviTro.Geometry.Globals.VD_ZERO6)
 
                                 If tmp_spline <> -1 Then
                                     ActiveDoc.UndoHistory.PushEnable(False)
@@ -238,14 +238,14 @@ Partial Public Class PlanDesign
     Private Sub BaseControl_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles BaseControl.MouseWheel
         _underMouseWheel = True
         ' Selection preview is off while the wheel turns. Hover or mouse-up turns it back on.
-        Me.ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.vdNone
+        Me.ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.OFF
     End Sub
     Private Sub BaseControl_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles BaseControl.MouseHover
         _underMouseWheel = False
-        Me.ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.vdPreviewWindow
+        Me.ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.ON
     End Sub
     Private Sub BaseControl_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles BaseControl.MouseUp
-        Me.ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.vdPreviewWindow
+        Me.ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.ON
     End Sub
     Private Sub DefaultPropertiesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefaultPropertiesToolStripMenuItem.Click
         ShowPlanDefaultProperties(Nothing)
@@ -400,7 +400,7 @@ Partial Public Class PlanDesign
                 .PolarTrack = True
                 .PolarTrackAngle = MiviTro.Geometry.Globals.DegreesToRadians(1)
                 .PolarTrackLock = False
-                .PolarTrackActionFlag = PolarTrackActionFlags.PolarTrackLock
+                .PolarTrackActionFlag = PolarTrackActionFlags.PlineAutoSnap
 
                 Dim Angle As Double = .SnapAngle
 
@@ -510,7 +510,7 @@ Partial Public Class PlanDesign
         ' running. Otherwise any space grid still active is cleared.
         If _DrawingCommands.ToolStripButtonSpaceGridSnap.Checked AndAlso Me.ActiveDoc.ActionLayout.OverAllActiveAction IsNot Nothing AndAlso Me.ActiveDoc.ActionLayout.OverAllActiveActions.Count > 1 Then
             If Me.isspacefig(args.Entity) Then
-                If args.MouseAction = vdFigure.FigureMouseEventArgs.FigureMouseAction.MouseOver Then
+                If args.MouseAction = vdFigure.FigureMouseEventArgs.FigureMouseAction.MouseEnter Then
                     CheckEnterSnapModeFromSpaceHatch(args.Entity)
                 ElseIf args.MouseAction = vdFigure.FigureMouseEventArgs.FigureMouseAction.MouseLeave Then
                     ClearHatchGrid()

@@ -124,7 +124,7 @@ Partial Public Class PlanDesign
         ' Any exception from picking leaves ct as Nothing, and the menu then gets no content
         ' items.
         Try
-            ct = TryCast(ActiveDoc.Model.GetEntityFromPoint(_lastRightClick, ActiveDoc.GlobalRenderProperties.PickSize), SchematicContentFigure)
+            ct = TryCast(ActiveDoc.Model.GetEntityFromPoint(_lastRightClick, ActiveDoc.GlobalRenderProperties.PickSize, False), SchematicContentFigure)
         Catch ex As Exception
         End Try
         If ct Is Nothing OrElse ct.Deleted Then Return

@@ -54,9 +54,9 @@ Partial Public Class PlanDesign
         ' _dsPanRestore keeps a second scroll in the same message turn from saving Full as the
         ' flag to restore. BeginInvoke needs a window handle, so without one the flag is left
         ' alone.
-        If GlobalProperties IsNot Nothing AndAlso GlobalProperties.PanUserFlag <> vdRenderGlobalProperties.PanUserFlags.Full AndAlso Not _dsPanRestore AndAlso IsHandleCreated Then
+        If GlobalProperties IsNot Nothing AndAlso GlobalProperties.PanUserFlag <> vdRenderGlobalProperties.PanUserFlags.None AndAlso Not _dsPanRestore AndAlso IsHandleCreated Then
             PanFlags = GlobalProperties.PanUserFlag
-            GlobalProperties.PanUserFlag = vdRenderGlobalProperties.PanUserFlags.Full
+            GlobalProperties.PanUserFlag = vdRenderGlobalProperties.PanUserFlags.None
             _dsPanRestore = True
             ' The user's pan flag is put back on the next message-loop turn, after the scroll has
             ' been drawn with Full.
@@ -141,10 +141,10 @@ Partial Public Class PlanDesign
             For k = 0 To hitCount - 1
                 Dim ent = _dsIndex.Figure(hits(k))
                 If ent Is Nothing OrElse ent.visibility = vdFigure.VisibilityEnum.Invisible OrElse Not ent.IsVisible() Then Continue For
-                ' When input is waiting, drawing stops with Breaked so the view stays responsive;
+                ' When input is waiting, drawing stops with Break so the view stays responsive;
                 ' the library can then draw again. The visibility test runs first, so hidden
                 ' figures never cause a break.
-                If drawResult = vdRender.DrawStatus.Breaked OrElse Not render.IsMessageQueEmpty() Then drawResult = vdRender.DrawStatus.Breaked : Exit For
+                If drawResult = vdRender.DrawStatus.Break OrElse Not render.IsMessageQueEmpty() Then drawResult = vdRender.DrawStatus.Break : Exit For
                 If winSet AndAlso Not PlanSceneIndex.BoxInside(ent, wl, wb, wr, wt) Then Continue For
                 ' A figure caught by the select box is handed to the box selection instead of
                 ' being drawn here.
@@ -157,7 +157,7 @@ Partial Public Class PlanDesign
         Else
             For Each ent As vdFigure In _dsList
                 If ent Is Nothing OrElse ent.visibility = vdFigure.VisibilityEnum.Invisible OrElse Not ent.IsVisible() Then Continue For
-                If drawResult = vdRender.DrawStatus.Breaked OrElse Not render.IsMessageQueEmpty() Then drawResult = vdRender.DrawStatus.Breaked : Exit For
+                If drawResult = vdRender.DrawStatus.Break OrElse Not render.IsMessageQueEmpty() Then drawResult = vdRender.DrawStatus.Break : Exit For
                 If winSet AndAlso Not PlanSceneIndex.BoxInside(ent, wl, wb, wr, wt) Then Continue For
                 If bxSet AndAlso PlanSceneIndex.IsXrefInBox(ent, bxl, bxb, bxr, bxt) Then drawResult = PlanSceneIndex.SelectByBox(render, ent) : Continue For
                 If Not render.IsBoundaryClip(ent.BoundingBox) Then Continue For
@@ -260,7 +260,7 @@ Partial Public Class PlanDesign
                 Dim o = vw.Transform(New gPoint(0, 0, 0)), d = vw.Transform(New gPoint(dx, dy, 0))
                 Dim box = New Box(_dpSelBox), tr = New Matrix() : tr.TranslateMatrix(d.x - o.x, d.y - o.y, d.z - o.z) : box.TransformBy(tr)
                 Dim rc = New vdPolyline(ActiveDoc) : rc.VertexList.Add(box.Min) : rc.VertexList.Add(box.UpperLeft) : rc.VertexList.Add(box.Max) : rc.VertexList.Add(box.LowerRight)
-                rc.Flag = VdConstPlineFlag.PlineClose : rc.LineType = ActiveDoc.LineTypes.DPIDash : rc.PenColor = New vdColor(i.GlobalProperties.GripColor) : rc.Update() : rc.Draw(i)
+                rc.Flag = VdConstPlineFlag.PlFlagCLOSE : rc.LineType = ActiveDoc.LineTypes.DPIDash : rc.PenColor = New vdColor(i.GlobalProperties.GripColor) : rc.Update() : rc.Draw(i)
             Else
                 If _dpImage Is Nothing Then Return
                 Dim t = New Matrix() : t.TranslateMatrix(_dragViewBox.Min.x + dx, _dragViewBox.Min.y + dy, 0)
@@ -311,7 +311,7 @@ Partial Public Class PlanDesign
             Finally
                 g.Dispose()
             End Try
-            Dim im = New ImageBind() : im.SelectImage(b) : im.Transparency = t : im.InterpolationMode = ImageBind.ImageInterpolationMode.NearestNeighborNoSize : _dpImage = im
+            Dim im = New ImageBind() : im.SelectImage(b) : im.Transparency = t : im.InterpolationMode = ImageBind.ImageInterpolationMode.NearestNeighbor : _dpImage = im
             ' _dragViewBox holds the view-space corners of the full bitmap, margins included. This
             ' is the rectangle the image is drawn into, shifted by the move offset.
             Dim v = r.Pixel2ViewMatrix : _dragViewBox = New Box(v.Transform(New gPoint(-marginX, -marginY, 0)), v.Transform(New gPoint(w + marginX, h + marginY, 0)))

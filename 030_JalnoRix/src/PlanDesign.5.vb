@@ -134,7 +134,7 @@ Partial Public Class PlanDesign
         res.FreezeEvents = True
         Dim pts As New gPoints()
         pts.AddRange(New MiviTro.Geometry.Box(p1, p2))
-        res.Select(If(crossing, MiviTro.Render.RenderSelect.SelectingMode.Crossing, MiviTro.Render.RenderSelect.SelectingMode.Window), pts)
+        res.Select(If(crossing, MiviTro.Render.RenderSelect.SelectingMode.CrossingWindowRectangle, MiviTro.Render.RenderSelect.SelectingMode.WindowRectangle), pts)
         ' The real result is capped again at the same 20000.
         If res.Count() > 20000 Then Return Nothing
 

@@ -172,7 +172,7 @@ Partial Public Class PlanDesign
             Dim xr = ins.Block.ExternalReference
             Dim xUnits = CustomVDFObjects.Plan.PlanUnitGuess.Guess(xr).Units
             ' Fall back to the stamped InsUnits only when the guess gives no units.
-            If xUnits = vdDocument.InsUnitsEnum.Unitless Then xUnits = xr.InsUnits
+            If xUnits = vdDocument.InsUnitsEnum.Unspecified Then xUnits = xr.InsUnits
             Dim xMetresPerUnit As Double = XrefUnitsForm.MetresPerUnit(xUnits)
             ' Units without a known metre length are skipped.
             If xMetresPerUnit <= 0 Then Continue For
@@ -329,10 +329,10 @@ Partial Public Class PlanDesign
             xRefUnits
         ' The guess replaces the stamped units only when those are unitless, metres or
         ' millimetres; other stamped units are kept.
-        If guess.Units <> MiviTro.Professional.vdObjects.vdDocument.InsUnitsEnum.Unitless AndAlso
-           (xRefUnits = MiviTro.Professional.vdObjects.vdDocument.InsUnitsEnum.Unitless OrElse
-            xRefUnits = MiviTro.Professional.vdObjects.vdDocument.InsUnitsEnum.Meter OrElse
-            xRefUnits = MiviTro.Professional.vdObjects.vdDocument.InsUnitsEnum.Millimeter) Then
+        If guess.Units <> MiviTro.Professional.vdObjects.vdDocument.InsUnitsEnum.Unspecified AndAlso
+           (xRefUnits = MiviTro.Professional.vdObjects.vdDocument.InsUnitsEnum.Unspecified OrElse
+            xRefUnits = MiviTro.Professional.vdObjects.vdDocument.InsUnitsEnum.Meters OrElse
+            xRefUnits = MiviTro.Professional.vdObjects.vdDocument.InsUnitsEnum.Millimeters) Then
             preferredUnits = guess.Units
         End If
         Dim xRefMetresPerUnit As Double = XrefUnitsForm.MetresPerUnit(preferredUnits)
@@ -370,7 +370,7 @@ Partial Public Class PlanDesign
             Case XrefUnitsForm.XrefUnitsChoice.ConvertProject
                 ' The project switches to the xref's units, and the xref is passed in so it keeps
                 ' its scale.
-                ConvertUnits(preferredUnits = MiviTro.Professional.vdObjects.vdDocument.InsUnitsEnum.Millimeter, True, ins)
+                ConvertUnits(preferredUnits = MiviTro.Professional.vdObjects.vdDocument.InsUnitsEnum.Millimeters, True, ins)
                 SaveAfterUnitChange()
             Case XrefUnitsForm.XrefUnitsChoice.DefaultProperties
                 ShowPlanDefaultProperties(ins)

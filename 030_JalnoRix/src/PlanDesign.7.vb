@@ -245,7 +245,7 @@ Partial Public Class PlanDesign
             ArrowBlock.Origin = New gPoint(1, 0.2)
             Dim pline As New vdPolyline(ActiveDoc, points)
             pline.Layer = ActiveDoc.Layers.FindName("0")
-            pline.Flag = VdConstPlineFlag.PlineClosed
+            pline.Flag = VdConstPlineFlag.PlFlagCLOSE
             pline.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
             ' A solid fill by block takes the colour of each insert rather than a fixed one.
             pline.HatchProperties.FillColor.ByBlock = True

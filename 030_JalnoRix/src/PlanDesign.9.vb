@@ -401,7 +401,7 @@ Partial Public Class PlanDesign
             ' previous state.
             ActiveDoc.UndoHistory.PushEnable(False)
             _DrawingCommands.ClearSelections()
-            Dim sel As vdSelection = _DrawingCommands.GetGripSelection()
+            Dim sel As vdSelection = _DrawingCommands.GetGripSelection(True)
             If Not sel Is Nothing Then
                 ' Events are frozen while entities are added. The grip selection handler is then
                 ' called once, after the loop, with the full selection.

@@ -518,7 +518,7 @@ Friend NotInheritable Class PlanSceneIndex
         If isPick Then
             If _pickClipBox Is Nothing Then Return False
             If DirectCast(_pickClipBox.GetValue(render), Rectangle) = Rectangle.Empty Then Return False
-        ElseIf render.Display <> vdRender.DisplayMode.GDIPLUS Then
+        ElseIf render.Display <> vdRender.DisplayMode.SCREEN Then
             Return False
         End If
 

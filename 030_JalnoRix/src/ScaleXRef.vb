@@ -27,9 +27,9 @@ Public Class ScaleXRef
         MessageBox.Show("Pick two points to define the distance of " & DrawingFunctions.ACTION_SCALE_XREF_VALUE & CustomVDFObjects.Plan.PlanUnits.UnitName(Plan.ActiveDoc), "Info", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Dim p1 As New MiviTro.Geometry.gPoint
-        If Plan.ActiveDoc.ActionUtility.getUserPoint(p1) = MiviTro.Actions.StatusCode.Done Then
+        If Plan.ActiveDoc.ActionUtility.getUserPoint(p1) = MiviTro.Actions.StatusCode.Success Then
             Dim p2 As New MiviTro.Geometry.gPoint
-            If Plan.ActiveDoc.ActionUtility.getUserPoint(p2) = MiviTro.Actions.StatusCode.Done Then
+            If Plan.ActiveDoc.ActionUtility.getUserPoint(p2) = MiviTro.Actions.StatusCode.Success Then
 
                 Plan.ActiveDoc.World2UserMatrix.TransformPt(p1, p1)
                 Plan.ActiveDoc.World2UserMatrix.TransformPt(p2, p2)

@@ -277,7 +277,7 @@ Public Class SpaceFigure
         Get
             Dim st As vdMText = SpaceMText
             ' A deleted label counts as hidden.
-            Return If(st IsNot Nothing AndAlso Not st.Deleted, st.visibility = vdFigure.VisibilityEnum.VdVisible, False)
+            Return If(st IsNot Nothing AndAlso Not st.Deleted, st.visibility = vdFigure.VisibilityEnum.Visible, False)
         End Get
         Set(ByVal value As Boolean)
             UnderSaveUndoAction(DOC_TO_PLAN(_fig.Document), True, "SpaceTextVisibility")
@@ -292,7 +292,7 @@ Public Class SpaceFigure
                 ' again.
                 _fig.XProperties("SpaceText") = st.Handle
             Else
-                st.visibility = If(value, vdFigure.VisibilityEnum.VdVisible, vdFigure.VisibilityEnum.VdInvisible)
+                st.visibility = If(value, vdFigure.VisibilityEnum.Visible, vdFigure.VisibilityEnum.Invisible)
             End If
             UnderSaveUndoAction(DOC_TO_PLAN(_fig.Document), False, "SpaceTextVisibility")
         End Set

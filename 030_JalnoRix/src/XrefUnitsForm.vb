@@ -28,24 +28,24 @@ Friend Class XrefUnitsForm
     ''' </summary>
     Friend Shared Function MetresPerUnit(u As InsUnitsEnum) As Double
         Select Case u
-            Case InsUnitsEnum.vdMillimeter : Return 0.001
-            Case InsUnitsEnum.vdCentimeter : Return 0.01
-            Case InsUnitsEnum.vdDecimeter : Return 0.1
-            Case InsUnitsEnum.vdMeter : Return 1.0
-            Case InsUnitsEnum.vdInches : Return 0.0254
-            Case InsUnitsEnum.vdFeets : Return 0.3048
+            Case InsUnitsEnum.Millimeters : Return 0.001
+            Case InsUnitsEnum.Centimeters : Return 0.01
+            Case InsUnitsEnum.Decimeters : Return 0.1
+            Case InsUnitsEnum.Meters : Return 1.0
+            Case InsUnitsEnum.Inches : Return 0.0254
+            Case InsUnitsEnum.Feet : Return 0.3048
             Case Else : Return 0.0
         End Select
     End Function
 
     Friend Shared Function UnitText(u As InsUnitsEnum) As String
         Select Case u
-            Case InsUnitsEnum.vdMillimeter : Return "mm"
-            Case InsUnitsEnum.vdCentimeter : Return "cm"
-            Case InsUnitsEnum.vdDecimeter : Return "dm"
-            Case InsUnitsEnum.vdMeter : Return "m"
-            Case InsUnitsEnum.vdInches : Return "inches"
-            Case InsUnitsEnum.vdFeets : Return "feet"
+            Case InsUnitsEnum.Millimeters : Return "mm"
+            Case InsUnitsEnum.Centimeters : Return "cm"
+            Case InsUnitsEnum.Decimeters : Return "dm"
+            Case InsUnitsEnum.Meters : Return "m"
+            Case InsUnitsEnum.Inches : Return "inches"
+            Case InsUnitsEnum.Feet : Return "feet"
             ' Unlisted units fall back to the lower-cased enum name, so the text never comes out
             ' empty.
             Case Else : Return u.ToString().ToLower()
@@ -69,13 +69,13 @@ Friend Class XrefUnitsForm
 
         ' The project is always treated as either mm or m.
         Dim projectUnitText As String = If(projectMm, "mm", "m")
-        Dim headerText As String = If(headerUnits = InsUnitsEnum.vdUnDefined, "not set in the file", UnitText(headerUnits))
+        Dim headerText As String = If(headerUnits = InsUnitsEnum.Unspecified, "not set in the file", UnitText(headerUnits))
         ' fileUnits is the unit read from the drawing's size. A zero value is never reported as a
         ' mismatch, so there is no evidence line and no note for it.
         Dim haveMismatch As Boolean = (fileUnits <> headerUnits AndAlso CUInt(fileUnits) <> 0UI)
         Dim mismatchNote As String = ""
         If haveMismatch Then
-            If headerUnits = InsUnitsEnum.vdUnDefined Then
+            If headerUnits = InsUnitsEnum.Unspecified Then
                 mismatchNote = "The file does not say its drawing unit; its size reads as " & UnitText(fileUnits) & ". "
             Else
                 mismatchNote = "The file says " & UnitText(headerUnits) & ", but its size reads as " & UnitText(fileUnits) & ". "
@@ -89,7 +89,7 @@ Friend Class XrefUnitsForm
         ' unit.
         Dim sameUnit As Boolean = hasScale AndAlso Math.Abs(scaleToProject - 1.0#) < 0.000001
         ' One-action switch only when the project is mm/m and the units are genuinely different
-        Dim canProjectConvert As Boolean = hasScale AndAlso Not sameUnit AndAlso (fileUnits = InsUnitsEnum.vdMillimeter OrElse fileUnits = InsUnitsEnum.vdMeter)
+        Dim canProjectConvert As Boolean = hasScale AndAlso Not sameUnit AndAlso (fileUnits = InsUnitsEnum.Millimeters OrElse fileUnits = InsUnitsEnum.Meters)
 
         ' Everything goes into one stack so the help text re-wraps to whatever the form width is
         Dim body As New TableLayoutPanel() With {

@@ -40,6 +40,13 @@ Public Class SymbolContainer
         FinalCircuits
         GroupColor
         FirstWireLength
+        vdSymbolsXprop
+        vdColorXprop
+        FigureCount
+        ConduitLength
+        IntendedorActual
+        OLdName
+        Measured
     End Enum
 End Class
 End Namespace

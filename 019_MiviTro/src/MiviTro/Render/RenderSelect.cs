@@ -156,6 +156,8 @@ namespace MiviTro.Render
         public bool IsWindowSelectingMode { get { return mMode == SelectingMode.WindowRectangle || mMode == SelectingMode.WindowPolygon; } }
         /// <summary>True while the pick looks for tooltips and urls.</summary>
         public bool IsToolTipSelecting { get { return (mScanFlag & vdglTypes.ScanFlag.TOOLTIP) != 0; } }
+        /// <summary>True while the pick looks for object snap points.</summary>
+        public bool IsOnsnapSelecting { get { return (mScanFlag & vdglTypes.ScanFlag.OSNAPS) != 0; } }
         /// <summary>True when the pick is at a single point.</summary>
         public bool IsSinglePointSelect { get { return mIsSinglePoint; } }
         public bool UseSortingOrder { get { return mUseSortingOrder; } set { mUseSortingOrder = value; } }

@@ -194,6 +194,14 @@ namespace MiviTro.Render
         {
             SetLwWidth(lineweight);
         }
+        /// <summary>
+        /// Sets a line weight; the values that go with it (a DoubleArray of the pen's colour index
+        /// and its layer's print weight) are not needed to keep it.
+        /// </summary>
+        public void SetLwWidth(double lineweight, object values)
+        {
+            SetLwWidth(lineweight);
+        }
         /// <summary>The width in pixels on the render (at least 0).</summary>
         public float GetPixelWidth(vdRender render)
         {

@@ -102,6 +102,7 @@ Public Class FinalCircuitType
         None
         NotSelected
         LightingPoint
+        FinalCircuit
     End Enum
 
     <NonSerialized> Private _Xelement As XElement

@@ -29,6 +29,12 @@ namespace MiviTro.Professional.Dialogs
             mControl.ColorSelected += OnColorSelected;
         }
 
+        /// <param name="color">The colour edited, with the By Layer and By Block buttons on.</param>
+        public frmColor(vdColor color) : this(color, false) { }
+
+        /// <summary>A dialog on a new colour.</summary>
+        public frmColor() : this(new vdColor(), false) { }
+
         /// <summary>The colour edited.</summary>
         public vdColor Color
         {

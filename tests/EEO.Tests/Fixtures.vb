@@ -1,0 +1,113 @@
+Imports System.IO
+Imports System.Threading
+Imports ElectricalOMCommon
+
+''' <summary>
+''' Runs the test bodies, one after another, on one UI thread for the whole run, and helps them
+''' find controls and answer dialogs.
+''' </summary>
+Friend Module Ui
+
+    Private ReadOnly _queue As New Concurrent.BlockingCollection(Of Action)
+    Private _thread As Thread
+
+    Sub Run(body As Action)
+        Dim err As Exception = Nothing
+        Using done As New ManualResetEventSlim(False)
+            SyncLock _queue
+                If _thread Is Nothing Then
+                    _thread = New Thread(
+                        Sub()
+                            SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                            For Each work As Action In _queue.GetConsumingEnumerable()
+                                work()
+                            Next
+                        End Sub) With {.IsBackground = True}
+                    _thread.SetApartmentState(ApartmentState.STA)
+                    _thread.Start()
+                    AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                                        _queue.CompleteAdding()
+                                                                        _thread.Join(5000)
+                                                                    End Sub
+                End If
+            End SyncLock
+            _queue.Add(
+                Sub()
+                    Try
+                        body()
+                    Catch ex As Exception
+                        err = ex
+                    Finally
+                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                            f.Dispose()
+                        Next
+                        done.Set()
+                    End Try
+                End Sub)
+            done.Wait()
+        End Using
+        If err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(err).Throw()
+    End Sub
+
+    ''' <summary>Runs handler once on the first visible open form of type T (a modal dialog included).</summary>
+    Sub OnForm(Of T As Form)(handler As Action(Of T))
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick,
+            Sub()
+                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                If f IsNot Nothing Then
+                    tm.Stop()
+                    handler(f)
+                End If
+            End Sub
+        tm.Start()
+    End Sub
+
+    Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return CType(parent.Controls.Find(name, True).First(), T)
+    End Function
+
+    ''' <summary>The button of the schedule editor with this text.</summary>
+    Function ButtonOf(editor As Form, text As String) As Button
+        Return editor.Controls.OfType(Of Button)().Single(Function(b) b.Text = text)
+    End Function
+
+    ''' <summary>The month boxes of the schedule editor, January first.</summary>
+    Function MonthBoxes(editor As Form) As List(Of NumericUpDown)
+        Return editor.Controls.OfType(Of NumericUpDown)().OrderBy(Function(n) n.Left).ThenBy(Function(n) n.Top).ToList()
+    End Function
+
+    ''' <summary>
+    ''' The program keeps its data under the user's application data folder: point that at a
+    ''' scratch folder once, before the data folders are first used.
+    ''' </summary>
+    Sub UseScratchDataFolder()
+        Static done As Boolean
+        If done Then Return
+        done = True
+        Dim cfg As String = Path.Combine(Path.GetTempPath(), "eeo-tests-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(cfg)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", cfg)
+        WriteCircuitTypes()
+    End Sub
+
+    ' The program's global data loads the circuit and load types when first touched (the
+    ' installer ships them) and shows a modal message without them: empty lists here. Apart from
+    ' UseScratchDataFolder, since Mono may set up the folders' class when it compiles a method using it.
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Sub WriteCircuitTypes()
+        File.WriteAllText(Directories.Dir.FinalCircuitTypes.ToString() & "FinalCircuitTypes.dat", "<FinalCircuitTypes />")
+        File.WriteAllText(Directories.Dir.FinalCircuitTypes.ToString() & "VALVANIXLoadTypes.dat", "<VALVANIXLoadTypes />")
+    End Sub
+
+End Module
+
+''' <summary>The main window as the load schedules form reaches it (late bound): its boards.</summary>
+Public Class TestMain
+    Public MultiThreadDbs As New List(Of db)
+End Class
+
+''' <summary>The main form object of the program's global data: the active project window.</summary>
+Public Class TestMainForm
+    Public Property ActiveMain As Object
+End Class
