@@ -234,7 +234,7 @@ Public Class ArcCalc
     ''' less writes no_contact; otherwise the caller's string is left as it was. Other takes the
     ''' NFPA 70E table.
     ''' </summary>
-    Public Function getRestrictedApproachBoundaryMeters(ByRef no_contact As String) As Double
+    Public Function getRestrictedApproachBoundaryMeters(Optional ByRef no_contact As String = Nothing) As Double
         If BoundaryType = EnumBoundaryType.EN50110 Then
             If V <= 1 Then
                 no_contact = "No contact"

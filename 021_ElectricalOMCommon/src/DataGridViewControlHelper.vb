@@ -1,6 +1,6 @@
 Imports ElectricalOMCommon.Tree
 
-Module DataGridViewControlHelper
+Public Module DataGridViewControlHelper
     Public Sub DoubleBufferedDG(ByVal dgv As System.Windows.Forms.DataGridView, ByVal setting As Boolean)
         Dim dgvType As Type = dgv.GetType()
         ' DoubleBuffered is a protected property of Control, so it can only be set from outside

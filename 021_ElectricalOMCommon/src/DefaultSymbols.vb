@@ -47,6 +47,11 @@ Public Class DefaultSymbols
         Return GetDefaultSymbolName(CStr(CInt(type)))
     End Function
 
+    ''' <summary>A supply symbol code given as a number, as the DefaultSymbolsEnum values are.</summary>
+    Public Shared Function GetDefaultSymbolName(type As Integer) As String
+        Return GetDefaultSymbolName(CStr(type))
+    End Function
+
     Public Shared Function GetDefaultSymbolName(type As EnumSymbolType) As String
         Return GetDefaultSymbolName(type.ToString())
     End Function

@@ -243,7 +243,7 @@ Partial Public Module Electrical2OMeditionFunctions
     ''' values to their nominal line value, so 230 V gives 400 rather than 398.4. Any other value
     ''' uses √3 rounded to whole volts, e.g. 127 V gives 220 V.
     ''' </summary>
-    Public Function get3PhVoltsFrom1Ph(volts_1ph As Double, connection As supply.EnumSupplyConnection) As Double
+    Public Function get3PhVoltsFrom1Ph(volts_1ph As Double, Optional connection As supply.EnumSupplyConnection = supply.EnumSupplyConnection.Star) As Double
         If connection = supply.EnumSupplyConnection.Delta Then
             Return 2 * volts_1ph
         End If

@@ -79,11 +79,10 @@ Public Module Electrical2OMeditionPDFunctions
             Dim increm As Integer = 1
             Dim multip As Integer = -1
             ' The walk always goes from shorter to longer times, and multip picks the neighbour on
-            ' the shorter-time side. In reversed order the first index visited is Count - 1, whose
-            ' neighbour lies past the end, so a time at or below that point's time ends in the
-            ' Catch with NaN.
+            ' the shorter-time side. In reversed order it starts one short of the end, so its first
+            ' neighbour is the last point.
             If CurvePointsCount > 1 AndAlso CurveMax(0).y > CurveMax(CurvePointsCount - 1).y Then
-                start = CurvePointsCount - 1
+                start = CurvePointsCount - 2
                 finish = 1
                 increm = -1
                 multip = 1
@@ -1208,12 +1207,10 @@ sk1:
                 Dim finish As Integer = LetThroughPointsCount
                 Dim increm As Integer = 1
                 Dim multip As Integer = -1
-                ' The walk starts at the shorter-time end. In reversed order the first index
-                ' visited is Count - 1, and its neighbour (indexer + multip) lies past the end. A
-                ' fault current at or above that point's x throws on the lookup, and the Catch
-                ' returns 0.
+                ' The walk starts at the shorter-time end. In reversed order it starts one short
+                ' of the end, so its first neighbour (indexer + multip) is the last point.
                 If LetThroughPointsCount > 1 AndAlso curveTimeAtFault(0).y > curveTimeAtFault(LetThroughPointsCount - 1).y Then
-                    start = LetThroughPointsCount - 1
+                    start = LetThroughPointsCount - 2
                     finish = 1
                     increm = -1
                     multip = 1

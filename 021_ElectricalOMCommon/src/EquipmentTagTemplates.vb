@@ -7,13 +7,17 @@ Public Class EquipmentTagTemplates
     ''' separator.
     ''' </summary>
     Private typesFile As String = Directories.Dir.EquipmentTagTypes.ToString & "eqt.dat"
+    ' Mono drops a tree's selection when the dialog's window goes, so the type taken is kept here for the caller.
+    Private takenTag As String
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Save()
+        takenTag = SelectedEquipmentTag()
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
     Public Function SelectedEquipmentTag() As String
+        If TreeView1.SelectedNode Is Nothing AndAlso takenTag IsNot Nothing Then Return takenTag
         If TreeView1.SelectedNode IsNot Nothing Then
             ' The result has the form "Name|Color", with the colour as a signed ARGB integer. A
             ' black type gives "Equipment|-16777216". With nothing selected the result is "".

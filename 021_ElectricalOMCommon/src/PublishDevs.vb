@@ -202,8 +202,8 @@ Public Module PublishDevs
    Dim mans_changed_list As New List(Of String)
    'get the 'xm' - xml manufactures from the xml file
    Dim previous_xm As XElement = Nothing
-   If IO.File.Exists(DD_dir + "\" + fileName) Then
-    previous_xm = XDocument.Load(DD_dir + "\" + fileName).Root
+   If IO.File.Exists(IO.Path.Combine(DD_dir, fileName)) Then
+    previous_xm = XDocument.Load(IO.Path.Combine(DD_dir, fileName)).Root
    End If
    Dim dic_names As New Dictionary(Of String, XElement)
    For Each x In ReadManufactures(hide, Nothing)
@@ -303,7 +303,7 @@ Public Module PublishDevs
    For Each xm In mans
     xz.Root.Add(xm)
    Next
-   xz.Save(DD_dir + "\" + fileName)
+   xz.Save(IO.Path.Combine(DD_dir, fileName))
 
    Return True
   Catch ex As Exception

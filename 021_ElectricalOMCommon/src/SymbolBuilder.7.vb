@@ -66,6 +66,9 @@ Partial Public Class SymbolBuilder
         b.Update()
         doc.Blocks.AddItem(b)
         doc.SaveAs(VDFFile)
+        ' The library that opened the builder reads these back to reload its list.
+        SaveToBlock = b
+        Saved = True
         RefreshFormName("")
     End Sub
 

@@ -19,6 +19,12 @@ Partial Public Class pdselector2
             For Each m In d.Root.Elements
                 If m.Attribute("N") Is Nothing Then Continue For
                 manufactureIndex.Add(m)
+                ' Each device of the index is found later by its id through its family's file.
+                For Each f In m.Elements.SelectMany(Function(t) t.Elements)
+                    For Each dv In f.Elements
+                        GlobalData.DeviceFamilyDic(AttrOf(dv, "I")) = AttrOf(f, "I")
+                    Next
+                Next
                 If IsTrue(m, "DC") Then manufactureIndex_dc.Add(m)
                 If IsTrue(m, "HV") Then manufactureIndex_hv.Add(m)
             Next

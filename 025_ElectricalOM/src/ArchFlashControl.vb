@@ -240,8 +240,8 @@ Public Class ArchFlashControl
 
         End If
 
-        arcrow.Rtext = If(arc.BoundaryType = ArcCalc.EnumBoundaryType.IEC_50110_1, "Live working zone:", "Restricted Approach:")
-        arcrow.Ltext = If(arc.BoundaryType = ArcCalc.EnumBoundaryType.IEC_50110_1, "Vicinity zone:", "Limited Approach:")
+        arcrow.Rtext = If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "Live working zone:", "Restricted Approach:")
+        arcrow.Ltext = If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "Vicinity zone:", "Limited Approach:")
 
 
         Dim rgb As Color
@@ -732,7 +732,7 @@ Public Class ArchFlashControl
                 c.HatchProperties.FillColor.SystemColor = Color.White
                 vDoc.Model.Entities.Add(c)
 
-                Dim t As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.IEC_50110_1, "L", "R"), c.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+                Dim t As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "L", "R"), c.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
                 vDoc.Model.Entities.Add(t)
 
             End With
@@ -752,7 +752,7 @@ Public Class ArchFlashControl
                 c2.HatchProperties.FillColor.SystemColor = Color.White
                 vDoc.Model.Entities.Add(c2)
 
-                Dim t2 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.IEC_50110_1, "V", "L"), c2.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+                Dim t2 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "V", "L"), c2.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
                 vDoc.Model.Entities.Add(t2)
 
             End With
@@ -819,10 +819,10 @@ Public Class ArchFlashControl
 
             vDoc.Model.Entities.Add(c5)
 
-            Dim t4 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.IEC_50110_1, "L", "R"), c5.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+            Dim t4 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "L", "R"), c5.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
             vDoc.Model.Entities.Add(t4)
 
-            Dim t5 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.IEC_50110_1, "Live working zone" & If(rest_approach IsNot Nothing, " (" & rest_approach & ")", ""), "Restricted Approach"), c5.Center + New gPoint(c5.Radius * 1.5, 0), If(rest_approach IsNot Nothing, 18, radius),
+            Dim t5 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "Live working zone" & If(rest_approach IsNot Nothing, " (" & rest_approach & ")", ""), "Restricted Approach"), c5.Center + New gPoint(c5.Radius * 1.5, 0), If(rest_approach IsNot Nothing, 18, radius),
                                  VdConstHorJust.VdTextHorLeft, CType(100, VdConstVerJust), Nothing)
             vDoc.Model.Entities.Add(t5)
 
@@ -845,10 +845,10 @@ Public Class ArchFlashControl
 
             vDoc.Model.Entities.Add(c6)
 
-            Dim t41 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.IEC_50110_1, "V", "L"), c6.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+            Dim t41 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "V", "L"), c6.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
             vDoc.Model.Entities.Add(t41)
 
-            Dim t51 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.IEC_50110_1, "Vicinity zone", "Limited Approach"), c6.Center + New gPoint(c6.Radius * 1.5, 0), radius,
+            Dim t51 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "Vicinity zone", "Limited Approach"), c6.Center + New gPoint(c6.Radius * 1.5, 0), radius,
                                   VdConstHorJust.VdTextHorLeft, CType(100, VdConstVerJust), Nothing)
             vDoc.Model.Entities.Add(t51)
 
@@ -1213,13 +1213,13 @@ Public Class ArchFlashControl
 
 
             If arc.UseRestricted Then
-                arcrow.Rtext = If(arc.BoundaryType = ArcCalc.EnumBoundaryType.IEC_50110_1, "Live working zone" & vbNewLine & "EN 50110-1", If(arc.BoundaryType = ArcCalc.EnumBoundaryType.NFPA_70E, "Restricted Approach" & vbNewLine & "NFPA 70E", "Restricted Approach"))
+                arcrow.Rtext = If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "Live working zone" & vbNewLine & "EN 50110-1", If(arc.BoundaryType = ArcCalc.EnumBoundaryType.NFPA70E, "Restricted Approach" & vbNewLine & "NFPA 70E", "Restricted Approach"))
             Else
                 arcrow.Rtext = ""
             End If
 
             If arc.UseLimited Then
-                arcrow.Ltext = If(arc.BoundaryType = ArcCalc.EnumBoundaryType.IEC_50110_1, "Vicinity zone" & vbNewLine & "EN 50110-1", If(arc.BoundaryType = ArcCalc.EnumBoundaryType.NFPA_70E, "Limited Approach" & vbNewLine & "NFPA 70E", "Limited Approach"))
+                arcrow.Ltext = If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "Vicinity zone" & vbNewLine & "EN 50110-1", If(arc.BoundaryType = ArcCalc.EnumBoundaryType.NFPA70E, "Limited Approach" & vbNewLine & "NFPA 70E", "Limited Approach"))
             Else
                 arcrow.Ltext = ""
             End If

@@ -143,11 +143,11 @@ Partial Public Class CablesScheduleDwg
             ' "SCH_DB_A1_2" gives the same board in schedule mode.
             If name.StartsWith("BOQ") Then
                 dbname = name.Replace("BOQ_SCH_DB_", "")
-                dbname = "DB_" + dbname.Split("_", StringSplitOptions.None)(0)
+                dbname = "DB_" + dbname.Split({"_"}, StringSplitOptions.None)(0)
                 indmode = 1
             Else
                 dbname = name.Replace("SCH_DB_", "")
-                dbname = "DB_" + dbname.Split("_", StringSplitOptions.None)(0)
+                dbname = "DB_" + dbname.Split({"_"}, StringSplitOptions.None)(0)
             End If
             If Not DicDB_NAME_DB.ContainsKey(dbname) Then
                 Return False

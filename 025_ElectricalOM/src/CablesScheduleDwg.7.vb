@@ -159,7 +159,7 @@ Partial Public Class CablesScheduleDwg
 
                             Dim options As String() = Nothing
                             If _ref_header.Contains(":") Then
-                                options = _ref_header.Split(":", StringSplitOptions.None)
+                                options = _ref_header.Split({":"}, StringSplitOptions.None)
                             ElseIf IsNumeric(_ref_header) Then
                                 options = New String() {_ref_header}
                             End If
@@ -175,7 +175,7 @@ Partial Public Class CablesScheduleDwg
 
                             Dim options As String() = Nothing
                             If _ref_cols.Contains(":") Then
-                                options = _ref_cols.Split(":", StringSplitOptions.None)
+                                options = _ref_cols.Split({":"}, StringSplitOptions.None)
                             ElseIf IsNumeric(_ref_cols) Then
                                 options = New String() {_ref_cols}
                             End If

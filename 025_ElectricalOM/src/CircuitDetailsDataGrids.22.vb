@@ -104,7 +104,7 @@ Partial Public Class CircuitDetailsDataGrids
                                 If element.DC Then element.DC_Ikm = pdselection.ProtectiveDeviceSelectorControl1._DC_IKm_selected
                                 ' Parallel protection values are copied only for a DB family
                                 ' device. Otherwise the element keeps its previous values.
-                                If pdselection.ProtectiveDeviceSelectorControl1._DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.DB Then
+                                If pdselection.ProtectiveDeviceSelectorControl1._DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.MCCB Then
                                     element.ParallelProtection = pdselection.ProtectiveDeviceSelectorControl1._parallelProtection
                                     element.ParallelProtectionDerating = pdselection.ProtectiveDeviceSelectorControl1._parallelProtectionDerating
                                 End If

@@ -202,8 +202,8 @@ Partial Module Functions
                 PARENT_RCD_PROTECTION = True
                 parent_small = db.Description
                 tmp = False
-            ElseIf Not db.HideConductor AndAlso db.useIncomerSC AndAlso db.DeviceInIncomerSC.get_IDn_RCD(db.DeviceSettingsIncomer) > 0 AndAlso (calcRCDTimeMCCBTTIncomer(db, Ief, time) < 10000) Then 'incomer
-                idn = db.DeviceInIncomerSC.get_IDn_RCD(db.DeviceSettingsIncomer)
+            ElseIf Not db.HideConductor AndAlso db.useIncomerSC AndAlso db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer) > 0 AndAlso (calcRCDTimeMCCBTTIncomer(db, Ief, time) < 10000) Then 'incomer
+                idn = db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer)
                 RCDType = db._rcbo_type_incomer
                 time = time
                 Device = db.DeviceInIncomerSC
@@ -236,9 +236,9 @@ Partial Module Functions
                 parent_small = db.Description
                 tmp = False
 
-            ElseIf db.HideConductor AndAlso db.useCPD AndAlso db.DeviceInSC.get_IDn_RCD(db.DeviceSettings) > 0 AndAlso (calcRCDTimeMCCBTT(db, Ief, time) < 10000) Then
+            ElseIf db.HideConductor AndAlso db.useCPD AndAlso db.DeviceInSC.IDn_RCD(db.DeviceSettings) > 0 AndAlso (calcRCDTimeMCCBTT(db, Ief, time) < 10000) Then
 
-                idn = db.DeviceInSC.get_IDn_RCD(db.DeviceSettings)
+                idn = db.DeviceInSC.IDn_RCD(db.DeviceSettings)
                 RCDType = db._rcbo_type
                 time = time
                 Device = db.DeviceInSC
@@ -275,8 +275,8 @@ Partial Module Functions
                 parent_small = db.Description
                 tmp = False
 
-            ElseIf db.DeviceInSC.get_IDn_RCD(db.DeviceSettings) > 0 AndAlso db.useCPD Then
-                idn = db.DeviceInSC.get_IDn_RCD(db.DeviceSettings)
+            ElseIf db.DeviceInSC.IDn_RCD(db.DeviceSettings) > 0 AndAlso db.useCPD Then
+                idn = db.DeviceInSC.IDn_RCD(db.DeviceSettings)
                 RCDType = db._rcbo_type
                 time = getRCDTime(db.DeviceInSC, Ief, db.DeviceSettings)
                 Device = db.DeviceInSC
@@ -311,8 +311,8 @@ Partial Module Functions
         ' on a System_Supply node.
         If idn = 0 AndAlso Not PE Is Nothing AndAlso PE.TreeNodeType = Tree.TreeNode.EnumTreeNodeTypeExt.System_Supply Then
             Dim sup As supply = PE
-            If sup.UseEACProtection AndAlso sup.EACProtectionDeviceIn.get_IDn_RCD(sup.EACdeviceSettings) > 0 Then
-                idn = sup.EACProtectionDeviceIn.get_IDn_RCD(sup.EACdeviceSettings)
+            If sup.UseEACProtection AndAlso sup.EACProtectionDeviceIn.IDn_RCD(sup.EACdeviceSettings) > 0 Then
+                idn = sup.EACProtectionDeviceIn.IDn_RCD(sup.EACdeviceSettings)
                 time = getRCDTime(sup.EACProtectionDeviceIn, Ief, sup.EACdeviceSettings)
                 Device = sup.EACProtectionDeviceIn
                 If lang = "_en" Then
@@ -374,7 +374,7 @@ Partial Module Functions
                         Return 0.4
                     End If
                 ElseIf CType(element, element).useCPD Then
-                    If CType(element, element).DeviceInSC.get_IDn_RCD(CType(element, element).DeviceSettings) >= 10 And CType(element, element).DeviceInSC.get_IDn_RCD(CType(element, element).DeviceSettings) <= 30 Then
+                    If CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) >= 10 And CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) <= 30 Then
                         Return 0.4
                     End If
                 End If
@@ -384,7 +384,7 @@ Partial Module Functions
                         Return 0.4
                     End If
                 ElseIf element.useCPD Then
-                    If CType(element, element).DeviceInSC.get_IDn_RCD(CType(element, element).DeviceSettings) >= 10 And CType(element, element).DeviceInSC.get_IDn_RCD(CType(element, element).DeviceSettings) <= 30 Then
+                    If CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) >= 10 And CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) <= 30 Then
                         Return 0.4
                     End If
                 End If
@@ -395,7 +395,7 @@ Partial Module Functions
                     Return 0.4
                 End If
             ElseIf element.useCPD Then
-                If CType(element, element).DeviceInSC.get_IDn_RCD(CType(element, element).DeviceSettings) >= 10 And CType(element, element).DeviceInSC.get_IDn_RCD(CType(element, element).DeviceSettings) <= 30 Then
+                If CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) >= 10 And CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) <= 30 Then
                     Return 0.4
                 End If
             End If

@@ -39,7 +39,7 @@ Partial Module Functions
                         ' Fuses and other devices call getIr with a different third flag. The same
                         ' split appears in the fuse tests below, though the flags passed vary by
                         ' branch.
-                        If DirectCast(parent, supply).EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse_LV Then
+                        If DirectCast(parent, supply).EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                             p_breakingCapacity = DirectCast(parent, supply).EACProtectionDeviceIn.getIr(DirectCast(parent, supply).EACdeviceSettings, False, True)
                         Else
                             p_breakingCapacity = DirectCast(parent, supply).EACProtectionDeviceIn.getIr(DirectCast(parent, supply).EACdeviceSettings, False, False)
@@ -57,7 +57,7 @@ Partial Module Functions
 
                             Dim iscal As Double = p4.imax1 * 1000
                             Dim p_breakingCapacity As Double
-                            If p4.MainDb.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse_LV Then
+                            If p4.MainDb.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                                 p_breakingCapacity = p4.MainDb.DeviceInSC.getIr(p4.MainDb.DeviceSettings, False, True)
                             Else
                                 p_breakingCapacity = p4.MainDb.DeviceInSC.getIr(p4.MainDb.DeviceSettings, False, False)
@@ -68,7 +68,7 @@ Partial Module Functions
 
                             Dim iscal As Double = p4.imax1 * 1000
                             Dim p_breakingCapacity As Double
-                            If p4.MainDb.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse_LV Then
+                            If p4.MainDb.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                                 p_breakingCapacity = p4.MainDb.DeviceInIncomerSC.getIr(p4.MainDb.DeviceSettingsIncomer, False, True)
                             Else
                                 p_breakingCapacity = p4.MainDb.DeviceInIncomerSC.getIr(p4.MainDb.DeviceSettingsIncomer, False, False)
@@ -113,7 +113,7 @@ Partial Module Functions
                     pCurve = p2.TimeAmperesCurveEarth
                     Itrip = p2.DeviceInSC.IDn_RCD(p2.DeviceSettings) / 1000
                     protectionEarth = True
-                ElseIf p2._useCPD AndAlso p2.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.PowerCircuitBreaker AndAlso p2.DeviceInSC.IDn_RCD(p2.DeviceSettings) > 0 Then
+                ElseIf p2._useCPD AndAlso p2.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.ACB AndAlso p2.DeviceInSC.IDn_RCD(p2.DeviceSettings) > 0 Then
                     pCurve = p2.TimeAmperesCurveEarth
                     Itrip = p2.DeviceInSC.IDn_RCD(p2.DeviceSettings) / 1000
                     protectionEarth = True
@@ -177,7 +177,7 @@ Partial Module Functions
                                 isUpstreamTransformer = True
                             End If
 
-                            If upstreamDb.use_rcd OrElse upstreamDb.useIncomerEarth OrElse (upstreamDb.useCPD AndAlso (upstreamDb.DeviceInSC.IDn_RCD(upstreamDb.DeviceSettings) > 0 OrElse (upstreamDb.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.PowerCircuitBreaker AndAlso upstreamDb.DeviceInSC.IDn_RCD(upstreamDb.DeviceSettings) > 0))) OrElse (upstreamDb.useIncomerSC AndAlso upstreamDb.DeviceInIncomerSC.IDn_RCD(upstreamDb.DeviceSettingsIncomer) > 0) Then
+                            If upstreamDb.use_rcd OrElse upstreamDb.useIncomerEarth OrElse (upstreamDb.useCPD AndAlso (upstreamDb.DeviceInSC.IDn_RCD(upstreamDb.DeviceSettings) > 0 OrElse (upstreamDb.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.ACB AndAlso upstreamDb.DeviceInSC.IDn_RCD(upstreamDb.DeviceSettings) > 0))) OrElse (upstreamDb.useIncomerSC AndAlso upstreamDb.DeviceInIncomerSC.IDn_RCD(upstreamDb.DeviceSettingsIncomer) > 0) Then
                                 p1 = upstreamDb
                                 Exit Do
                             End If
@@ -194,7 +194,7 @@ Partial Module Functions
                         If Not GlobalData.DNOSelectivity Then Return True
                         If Not p_supply.UseEACProtection And p_supply.UseHVProtection Then Return False
                         If p_supply.UseEACProtection Then
-                            If p_supply.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse_LV Then
+                            If p_supply.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                                 Return checkDesctiminationByCurve(p_supply.BackUpTimeAmperesCurve, pCurve, p_supply.EACProtectionDeviceIn.getIr(p_supply.EACdeviceSettings, True, True), Itrip, parent_Isc, 1, 1)
                             Else
                                 Return checkDesctiminationByCurve(p_supply.BackUpTimeAmperesCurve, pCurve, p_supply.EACProtectionDeviceIn.getIr(p_supply.EACdeviceSettings, False, False), Itrip, parent_Isc, 1, 1)
@@ -281,7 +281,7 @@ Partial Module Functions
 
                     ' This branch also runs when protectionEarth is False, so a downstream
                     ' overcurrent curve can be graded against an incomer's residual-current curve.
-                    If p1.useIncomerSC AndAlso p1.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.PowerCircuitBreaker AndAlso p1.DeviceInIncomerSC.IDn_RCD(p1.DeviceSettingsIncomer) > 0 Then
+                    If p1.useIncomerSC AndAlso p1.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.ACB AndAlso p1.DeviceInIncomerSC.IDn_RCD(p1.DeviceSettingsIncomer) > 0 Then
                         Dim p_Curve As TimeAmparesCurve
                         Dim p_ITrip As Double
                         p_Curve = p1.IncomersTimeAmperesCurveEarth
@@ -293,7 +293,7 @@ Partial Module Functions
 
                         completed = True
                         Return checkDesctiminationByCurve(p_Curve, pCurve, p_ITrip, Itrip, parent_Isc, p1.ParallelProtectionForSelectivityCheck, p2.ParallelProtectionForSelectivityCheck)
-                    ElseIf p1._useCPD AndAlso p1.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse_LV Then
+                    ElseIf p1._useCPD AndAlso p1.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                         ' An upstream LV fuse is graded on its overcurrent curve whatever the
                         ' downstream protection is, using getIr with both flags True.
                         Return checkDesctiminationByCurve(p1.TimeAmperesCurve, pCurve, p1.DeviceInSC.getIr(p1.DeviceSettings, True, True), Itrip, parent_Isc, p1.ParallelProtectionForSelectivityCheck, p2.ParallelProtectionForSelectivityCheck)
@@ -422,7 +422,7 @@ Partial Module Functions
                         If p_supply.SplitLoadForParallelSources AndAlso p_supply.ParallelSourcesCount > 1 AndAlso p_supply.MainDb IsNot Nothing Then
                             p_parall = p_supply.MainDb.ParallelSourcesCount
                         End If
-                        If p_supply.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse_LV Then
+                        If p_supply.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                             Return checkDesctiminationByCurve(p_supply.BackUpTimeAmperesCurve, pCurve, p_supply.EACProtectionDeviceIn.getIr(p_supply.EACdeviceSettings, True, True), Itrip, parent_Isc, CInt(p_parall), 1)
                         Else
                             Return checkDesctiminationByCurve(p_supply.BackUpTimeAmperesCurve, pCurve, p_supply.EACProtectionDeviceIn.getIr(p_supply.EACdeviceSettings, False, False), Itrip, parent_Isc, CInt(p_supply.ParallelProtection * p_parall), 1)
@@ -514,13 +514,13 @@ Partial Module Functions
                             If p_supply.SplitLoadForParallelSources AndAlso p_supply.ParallelSourcesCount > 1 AndAlso p_supply.MainDb IsNot Nothing Then
                                 p_parall = p_supply.MainDb.ParallelSourcesCount
                             End If
-                            If p_supply.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse_LV Then
+                            If p_supply.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                                 Return checkDesctiminationByCurve(p_supply.BackUpTimeAmperesCurveEarth, p2.TimeAmperesCurve, p_supply.EACProtectionDeviceIn.getIr(p_supply.EACdeviceSettings, True, True), p2.Inn, parent_Isc, CInt(p_parall), 1)
                             Else
                                 Return checkDesctiminationByCurve(p_supply.BackUpTimeAmperesCurve, p2.TimeAmperesCurve, p_supply.EACProtectionDeviceIn.getIr(p_supply.EACdeviceSettings, False, False), p2.Inn, parent_Isc, CInt(p_parall), 1)
                             End If
                         ElseIf p_supply.UseHVProtection AndAlso p_supply.VELROTEC_supply_method_index = 4 AndAlso p_supply.type = 3 Then
-                            If p_supply.HVProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse_LV Then
+                            If p_supply.HVProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                                 ' The HV fuse's trip value is scaled by 1000 and by the
                                 ' primary-to-low-voltage ratio so it can be set against the LV
                                 ' device. For example getIr 0.05, PrimaryVoltage 11000 and
@@ -550,7 +550,7 @@ Partial Module Functions
                     p_Curve = p1.IncomersTimeAmperesCurveEarth
                     p_ITrip = p1.DeviceInIncomerSC.IDn_RCD(p1.DeviceSettingsIncomer) / 1000
                     protectionEarth = True
-                ElseIf p1._useIncomerSC AndAlso p1.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.PowerCircuitBreaker AndAlso p1.IncomersTimeAmperesCurveEarth IsNot Nothing Then
+                ElseIf p1._useIncomerSC AndAlso p1.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.ACB AndAlso p1.IncomersTimeAmperesCurveEarth IsNot Nothing Then
                     ' A power breaker with an earth curve uses its getIr pick-up as the trip
                     ' value, not an IDn.
                     p_Curve = p1.IncomersTimeAmperesCurveEarth
@@ -583,7 +583,7 @@ Partial Module Functions
                     End If
                 End If
 
-                If p1._useCPD AndAlso p1.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.PowerCircuitBreaker AndAlso p1.TimeAmperesCurveEarth IsNot Nothing Then
+                If p1._useCPD AndAlso p1.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.ACB AndAlso p1.TimeAmperesCurveEarth IsNot Nothing Then
                     Return checkDesctiminationByCurve(p1.TimeAmperesCurveEarth, p_Curve, p1.DeviceInSC.getIr(p1._DeviceSettings, True, True), p_ITrip, p1.Ief, p1.ParallelProtectionForSelectivityCheck, p1.ParallelProtectionForSelectivityCheck)
                 ElseIf p1._useCPD And Not protectionEarth Then
                     Return checkDesctiminationByCurve(p1.TimeAmperesCurve, p_Curve, p1.Inn, p_ITrip, p1.Ief, p1.ParallelProtectionForSelectivityCheck, p1.ParallelProtectionForSelectivityCheck)

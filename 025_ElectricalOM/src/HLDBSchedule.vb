@@ -12,9 +12,9 @@ Partial Public Class HLDBSchedule
 
     ' WARNING!!! ONLY FOR FIXED 2 PAGE REPORT
     Dim Is3Ph As Boolean
-    Dim nextColor As Drawing.Color
-    Dim nextColor1 As Drawing.Color
-    Dim nextColor2 As Drawing.Color
+    Dim nextColor As System.Drawing.Color
+    Dim nextColor1 As System.Drawing.Color
+    Dim nextColor2 As System.Drawing.Color
     Dim r As DataRow
     Dim rows() As DataRow
     Dim currentIndex As Integer

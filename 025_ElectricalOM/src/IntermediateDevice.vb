@@ -23,7 +23,7 @@ Imports ElectricalOMCommon.Tree
 Public NotInheritable Class DeviceInConverter
     Inherits ExpandableObjectConverter
 
-    Public Overrides Function ConvertTo(context As ITypeDescriptorContext, culture As Globalization.CultureInfo, value As Object, destType As System.Type) As Object
+    Public Overrides Function ConvertTo(context As ITypeDescriptorContext, culture As System.Globalization.CultureInfo, value As Object, destType As System.Type) As Object
         ' Only a CPD position produces text. Every other case returns Nothing, and destType is not
         ' consulted.
         If value IsNot Nothing And TypeOf value Is IntermediateDevice Then

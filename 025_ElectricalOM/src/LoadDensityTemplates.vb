@@ -339,7 +339,7 @@ Public Class LoadDensityTemplates
             ' {"B", "Office", ""}. s(0) is c2's own name, hence i starts at 1. The trailing empty
             ' segment never matches a node, so the walk always ends in the graft branch below.
             ' Names containing "\" split wrongly.
-            Dim s() = t2.FullPath.Remove(t2.FullPath.Length - t2.Text.Length, t2.Text.Length).Split("\", StringSplitOptions.None)
+            Dim s() = t2.FullPath.Remove(t2.FullPath.Length - t2.Text.Length, t2.Text.Length).Split({"\"}, StringSplitOptions.None)
 
             If s.Length > 0 Then
                 Dim i As Integer = 1

@@ -1251,7 +1251,7 @@ Public Module MobileEOMFunctions
         End If
         If db_node.use_rcd Then
             SetValueAndRecordChange(db_node.RCDId, ChildXMLNode.Attribute("DeviceRCDID").Value, changes)
-            SetValueAndRecordChange(db_node._IDn_RCD, db_node.DeviceInRCD.get_IDn_RCD(Nothing), changes)
+            SetValueAndRecordChange(db_node._IDn_RCD, db_node.DeviceInRCD.IDn_RCD(Nothing), changes)
             ' A device reporting 0 for IDn gets the 30 default.
             If db_node._IDn_RCD = 0 Then db_node._IDn_RCD = 30
         End If
@@ -1394,7 +1394,7 @@ Public Module MobileEOMFunctions
         SetValueAndRecordChange(element_node.PDSCID, ChildXMLNode.Attribute("DeviceID").Value, changes)
         SetValueAndRecordChange(element_node.Inn, element_node.DeviceInSC.Rating, changes)
         SetValueAndRecordChange(element_node.RCDId, ChildXMLNode.Attribute("DeviceRCDID").Value, changes)
-        SetValueAndRecordChange(element_node._IDn_RCD, element_node.DeviceInRCD.get_IDn_RCD(Nothing), changes)
+        SetValueAndRecordChange(element_node._IDn_RCD, element_node.DeviceInRCD.IDn_RCD(Nothing), changes)
         ' A device reporting 0 for IDn gets the 30 default.
         If element_node._IDn_RCD = 0 Then element_node._IDn_RCD = 30
 
@@ -1643,14 +1643,14 @@ Public Module MobileEOMFunctions
                     ' device is checked first, then its RCD, then the parent board's incomer
                     ' device or incomer RCD.
                     Dim Issn As Double = 100
-                    If fc._useCPD AndAlso fc.DeviceInSC.get_IDn_RCD(fc._DeviceSettings) > 0 Then
-                        Issn = fc.DeviceInSC.get_IDn_RCD(fc._DeviceSettings)
+                    If fc._useCPD AndAlso fc.DeviceInSC.IDn_RCD(fc._DeviceSettings) > 0 Then
+                        Issn = fc.DeviceInSC.IDn_RCD(fc._DeviceSettings)
                     ElseIf fc._use_rcd Then
                         Issn = fc.IDn_RCD
                     ElseIf TypeOf fc.Parent Is db Then
                         Dim dd As db = CType(fc.Parent, db)
-                        If dd.useIncomerSC AndAlso dd.DeviceInIncomerSC.get_IDn_RCD(dd.DeviceSettingsIncomer) > 0 Then
-                            Issn = dd.DeviceInIncomerSC.get_IDn_RCD(dd.DeviceSettingsIncomer)
+                        If dd.useIncomerSC AndAlso dd.DeviceInIncomerSC.IDn_RCD(dd.DeviceSettingsIncomer) > 0 Then
+                            Issn = dd.DeviceInIncomerSC.IDn_RCD(dd.DeviceSettingsIncomer)
                         ElseIf dd._useIncomerEarth Then
                             If dd._IncomerIDn_RCD = 0 Then dd._IncomerIDn_RCD = 30
                             Issn = dd._IncomerIDn_RCD

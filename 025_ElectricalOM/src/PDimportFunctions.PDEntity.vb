@@ -144,5 +144,16 @@ Partial Module PDimportFunctions
                 Return EntityType = PDEntiryType.spd
             End Get
         End Property
+
+        ''' <summary>A board way read from the package: its number and the phase it is on.</summary>
+        Public Class WayInfo
+            Public ReadOnly Way As Integer
+            Public ReadOnly Phase As PDPhase
+
+            Public Sub New(way As Integer, phase As PDPhase)
+                Me.Way = way
+                Me.Phase = phase
+            End Sub
+        End Class
     End Class
 End Module

@@ -25,7 +25,7 @@ Partial Friend Class ProtectiveDeviceSelectorControl
             Dim res As Double = _DeviceIn.getEffectiveRating(Me._DeviceSettings)
             ' Parallel breakers multiply the rating: two 100 A devices with derating 0.9 give 180
             ' A. Other device kinds are never scaled.
-            If _DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.CIRCUIT_BREAKER AndAlso Me._parallelProtection > 1 Then
+            If _DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.MCCB AndAlso Me._parallelProtection > 1 Then
                 res = res * Me._parallelProtection * Me._parallelProtectionDerating
             End If
 
@@ -109,7 +109,7 @@ Partial Friend Class ProtectiveDeviceSelectorControl
         Me._currentLimiting = CurrentLimiting
 
         If device IsNot Nothing Then
-            If device.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.CIRCUIT_BREAKER Then
+            If device.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.MCCB Then
                 ' Parallel values are kept only for circuit breakers; otherwise they stay 1 so
                 ' nothing is scaled. The Double argument is converted to Integer with VB rounding,
                 ' so 2.5 becomes 2.
@@ -147,8 +147,8 @@ Partial Friend Class ProtectiveDeviceSelectorControl
         Else
             Me.Comboboxrcbotype.SelectedItem = Me._rcbo_type
             Me.ComboBoxPoles.Visible = Me._DeviceIn IsNot Nothing AndAlso Not Me._DeviceIn.P5 AndAlso Not Me._DeviceIn.P3
-            Me.LabelRCBOType.Visible = Me._DeviceIn IsNot Nothing AndAlso Me._DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCD_BLOCK
-            Me.Comboboxrcbotype.Visible = Me._DeviceIn IsNot Nothing AndAlso Me._DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCD_BLOCK
+            Me.LabelRCBOType.Visible = Me._DeviceIn IsNot Nothing AndAlso Me._DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCBO
+            Me.Comboboxrcbotype.Visible = Me._DeviceIn IsNot Nothing AndAlso Me._DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCBO
 
             If phase = 3 Then
                 ComboBoxPoles.Items(0) = "3"
@@ -180,7 +180,7 @@ Partial Friend Class ProtectiveDeviceSelectorControl
         Me.pdType.Text = Me._DeviceIn.DeviceFamelyParent.DeviceType.Name
         Me.pdFamely.Text = Me._DeviceIn.DeviceFamelyParent.Name
         Me.pdIn.Text = Me._DeviceIn.getEffectiveRating(Me._DeviceSettings)
-        If _DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.CIRCUIT_BREAKER AndAlso Me._parallelProtection > 1 Then
+        If _DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.MCCB AndAlso Me._parallelProtection > 1 Then
             ' Shows the count and the nominal Rating, e.g. "2x63", not the derated total that
             ' getRating returns.
             Me.pdIn.Text = Me._parallelProtection & "x" & Me._DeviceIn.Rating
@@ -260,7 +260,7 @@ Partial Friend Class ProtectiveDeviceSelectorControl
                 Me._DeviceSettings = InitVariables.ProdectiveDeviceSelector.getSettings()
             End If
 
-            If Me._DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.CIRCUIT_BREAKER Then
+            If Me._DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.MCCB Then
                 Me._parallelProtectionDerating = InitVariables.ProdectiveDeviceSelector.NumericUpDownParallelDerating.Value
                 Me._parallelProtection = InitVariables.ProdectiveDeviceSelector.NumericUpDownParallelProtection.Value
 
@@ -272,8 +272,8 @@ Partial Friend Class ProtectiveDeviceSelectorControl
 
             End If
 
-            Me.Comboboxrcbotype.Visible = Me._DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCD_BLOCK
-            Me.LabelRCBOType.Visible = Me._DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCD_BLOCK
+            Me.Comboboxrcbotype.Visible = Me._DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCBO
+            Me.LabelRCBOType.Visible = Me._DeviceIn.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCBO
 
             ' SetDeviceText can flip CheckBoxCurrentLimiting and so raise OnSelectionChanged
             ' itself; the host may then get two notifications for one change, the last one after

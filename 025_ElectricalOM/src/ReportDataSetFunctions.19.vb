@@ -408,7 +408,7 @@ Partial Module ReportDataSetFunctions
             ' curve type appended after a space.
             Dim DeviceStr As String = el.DeviceInSC.Rating & "A " & el.DeviceInSC.DeviceFamelyType.ToString
             If el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Switch OrElse
-                el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.CircuitBreaker OrElse
+                el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCCB OrElse
                 el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.FuseSwitch Then
                 DeviceStr &= " " & el.DeviceInSC.MCBCurveType
             End If

@@ -1005,7 +1005,7 @@ verify5:
                 ' phase for three-phase, or 3 kW when set as two-phase. All three phase variables
                 ' get the share, and the totals at 2150 drop the unused phase.
                 Dim threephase As Double = element.getWattsDiversified / 1000
-                If element.type = 3 AndAlso Not element.TypeElement Is Nothing AndAlso element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Two_phase Then
+                If element.type = 3 AndAlso Not element.TypeElement Is Nothing AndAlso element.TypeElement.ThreePhaseSetting = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Two_phase Then
                     threephase /= 2
                 Else
                     threephase /= 3
@@ -1167,7 +1167,7 @@ verify5:
 
                 End If
             End If
-        ElseIf element.type = 3 AndAlso Not element.TypeElement Is Nothing AndAlso element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Two_phase Then
+        ElseIf element.type = 3 AndAlso Not element.TypeElement Is Nothing AndAlso element.TypeElement.ThreePhaseSetting = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Two_phase Then
             phase_txt = element.TwoPhaseType
             nominal_phase = element.TwoPhaseType
             If lang = "_en" Then
@@ -1180,7 +1180,7 @@ verify5:
             nominal_phase = "L1,L2,L3"
             ' Or evaluates both sides, but each side's AndAlso still guards its own cast. A db
             ' with PhaseType 1 is shown without a neutral.
-            If (element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Three_phase) Or (element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(element, db).PhaseType = 1) Then
+            If (element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso element.TypeElement.ThreePhaseSetting = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Three_phase) Or (element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(element, db).PhaseType = 1) Then
                 If lang = "_en" Then
                     row.Item("phase") = "Three phase (" & getVolts(element, 3, False) & "V" & srcEarthVolts & ") / " & new_main.UserL1L2L3Txt
                 Else
@@ -1749,9 +1749,9 @@ verify5:
         If element.DeviceInSC.IsAdjustable Then
             Dim Ir As Double = myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2)
             If lang = "_en" Then
-                row.Item("In_description") = element.DeviceInSC.get_RatingForReport(element.DeviceSettings) & " (Set to " & Ir & ")"
+                row.Item("In_description") = element.DeviceInSC.RatingForReport(element.DeviceSettings) & " (Set to " & Ir & ")"
             Else
-                row.Item("In_description") = element.DeviceInSC.get_RatingForReport(element.DeviceSettings) & " (Ρύθμιση " & Ir & ")"
+                row.Item("In_description") = element.DeviceInSC.RatingForReport(element.DeviceSettings) & " (Ρύθμιση " & Ir & ")"
             End If
             If element.MultiplierForInn > 1 Then
                 ' Example: MultiplierForInn 3 with [In] 300 gives "3x100 = 300".
@@ -1811,7 +1811,7 @@ verify5:
                     Dim db As db = element
 
                     If Not use_incomer_atDBInsteadof_element_EndPoint Then
-                        row.device_rating = db.DeviceInIncomerSC.get_RatingForReport(db.DeviceSettingsIncomer)
+                        row.device_rating = db.DeviceInIncomerSC.RatingForReport(db.DeviceSettingsIncomer)
                         If db.DeviceInIncomerSC.IsAdjustable Then
                             row.device_rating &= " (Set to " & myRound(db.DeviceInIncomerSC.getIr(db.DeviceSettingsIncomer, False, False), 2) & ")"
                         End If
@@ -1825,7 +1825,7 @@ verify5:
                     ' incomer lines are then built around it.
                     Dim pdfDB As String = row.Item("PD_description")
                     If element.useCPD Then
-                        pdfDB = row.Item("PD_description") & " " & element.DeviceInSC.get_RatingForReport(element.DeviceSettings) & "A" & If(element.DeviceInSC.HasSettings, " (Set to " & myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2) & "A)", "") & vbCrLf
+                        pdfDB = row.Item("PD_description") & " " & element.DeviceInSC.RatingForReport(element.DeviceSettings) & "A" & If(element.DeviceInSC.HasSettings, " (Set to " & myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2) & "A)", "") & vbCrLf
                     Else
                         pdfDB = ""
                     End If
@@ -1856,10 +1856,10 @@ verify5:
                         End If
                     End If
                     If pf IsNot Nothing Then
-                        row.Item("PD_description") = "Upstream: " & pf.DescriptionWithManufacturer & " " & pf.get_RatingForReport(pfSetting) & "A" & If(pf.HasSettings, " (Set to " & myRound(pf.getIr(pfSetting, False, False), 2) & "A)", "")
-                        row.Item("PD_description") &= vbCrLf & pdfDB & "Incomer: " & CType(element, db).DeviceInIncomerSC.DescriptionWithManufacturer & " " & CType(element, db).DeviceInIncomerSC.get_RatingForReport(CType(element, db).DeviceSettingsIncomer) & "A" & If(CType(element, db).DeviceInIncomerSC.HasSettings, " (Set to " & myRound(CType(element, db).DeviceInIncomerSC.getIr(CType(element, db).DeviceSettingsIncomer, False, False), 2) & "A)", "") & If(calc_aashto OrElse omit_overload_upstream, "", vbCrLf & ASNZS_References.RegRef("Reg 433.2.2 for overload protection is applied"))
+                        row.Item("PD_description") = "Upstream: " & pf.DescriptionWithManufacturer & " " & pf.RatingForReport(pfSetting) & "A" & If(pf.HasSettings, " (Set to " & myRound(pf.getIr(pfSetting, False, False), 2) & "A)", "")
+                        row.Item("PD_description") &= vbCrLf & pdfDB & "Incomer: " & CType(element, db).DeviceInIncomerSC.DescriptionWithManufacturer & " " & CType(element, db).DeviceInIncomerSC.RatingForReport(CType(element, db).DeviceSettingsIncomer) & "A" & If(CType(element, db).DeviceInIncomerSC.HasSettings, " (Set to " & myRound(CType(element, db).DeviceInIncomerSC.getIr(CType(element, db).DeviceSettingsIncomer, False, False), 2) & "A)", "") & If(calc_aashto OrElse omit_overload_upstream, "", vbCrLf & ASNZS_References.RegRef("Reg 433.2.2 for overload protection is applied"))
                     Else
-                        row.Item("PD_description") = pdfDB & "Incomer: " & CType(element, db).DeviceInIncomerSC.DescriptionWithManufacturer & " " & CType(element, db).DeviceInIncomerSC.get_RatingForReport(CType(element, db).DeviceSettingsIncomer) & "A" & If(CType(element, db).DeviceInIncomerSC.HasSettings, " (Set to " & myRound(CType(element, db).DeviceInIncomerSC.getIr(CType(element, db).DeviceSettingsIncomer, False, False), 2) & "A)", "") & If(calc_aashto OrElse omit_overload_upstream, "", vbCrLf & ASNZS_References.RegRef("Reg 433.2.2 for overload protection is applied"))
+                        row.Item("PD_description") = pdfDB & "Incomer: " & CType(element, db).DeviceInIncomerSC.DescriptionWithManufacturer & " " & CType(element, db).DeviceInIncomerSC.RatingForReport(CType(element, db).DeviceSettingsIncomer) & "A" & If(CType(element, db).DeviceInIncomerSC.HasSettings, " (Set to " & myRound(CType(element, db).DeviceInIncomerSC.getIr(CType(element, db).DeviceSettingsIncomer, False, False), 2) & "A)", "") & If(calc_aashto OrElse omit_overload_upstream, "", vbCrLf & ASNZS_References.RegRef("Reg 433.2.2 for overload protection is applied"))
                     End If
                     hasOverloadAtEndPoint = False
                     ' Jumps over the generic device_rating and incomer text at 1724-1729, which
@@ -1872,8 +1872,8 @@ verify5:
         row.device_rating = row.Item("In_description")
 
         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(element, db).useIncomerSC AndAlso Not usePDFComponentsBecauseMainDB Then
-            row.Item("PD_description") &= " " & element.DeviceInSC.get_RatingForReport(element.DeviceSettings) & "A" & If(element.DeviceInSC.HasSettings, " (Set to " & myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2) & "A)", "")
-            row.Item("PD_description") &= vbCrLf & "Incomer: " & CType(element, db).DeviceInIncomerSC.DescriptionWithManufacturer & " " & CType(element, db).DeviceInIncomerSC.get_RatingForReport(CType(element, db).DeviceSettingsIncomer) & "A" & If(CType(element, db).DeviceInIncomerSC.HasSettings, " (Set to " & myRound(CType(element, db).DeviceInIncomerSC.getIr(CType(element, db).DeviceSettingsIncomer, False, False), 2) & "A)", "")
+            row.Item("PD_description") &= " " & element.DeviceInSC.RatingForReport(element.DeviceSettings) & "A" & If(element.DeviceInSC.HasSettings, " (Set to " & myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2) & "A)", "")
+            row.Item("PD_description") &= vbCrLf & "Incomer: " & CType(element, db).DeviceInIncomerSC.DescriptionWithManufacturer & " " & CType(element, db).DeviceInIncomerSC.RatingForReport(CType(element, db).DeviceSettingsIncomer) & "A" & If(CType(element, db).DeviceInIncomerSC.HasSettings, " (Set to " & myRound(CType(element, db).DeviceInIncomerSC.getIr(CType(element, db).DeviceSettingsIncomer, False, False), 2) & "A)", "")
             hasOverloadAtEndPoint = False
         End If
 verify4:
@@ -1901,17 +1901,17 @@ verify4:
             ' Adds the main-panel incomer line only when the check finds the panel that carries
             ' the overload at the end point.
             If CType(element, db).CheckOverloadAtEndPointForMainPanel(endPointValue, _db) AndAlso _db IsNot Nothing Then
-                row.Item("PD_description") &= " " & element.DeviceInSC.get_RatingForReport(element.DeviceSettings) & "A" & If(element.DeviceInSC.HasSettings, " (Set to " & myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2) & "A)", "")
+                row.Item("PD_description") &= " " & element.DeviceInSC.RatingForReport(element.DeviceSettings) & "A" & If(element.DeviceInSC.HasSettings, " (Set to " & myRound(element.DeviceInSC.getIr(element.DeviceSettings, False, False), 2) & "A)", "")
                 If _db.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(_db, db).useIncomerSC AndAlso Not _db.useCPD Then
-                    row.Item("PD_description") &= vbCrLf & "Incomer: " & CType(_db, db).DeviceInIncomerSC.DescriptionWithManufacturer & " " & CType(_db, db).DeviceInIncomerSC.get_RatingForReport(CType(_db, db).DeviceSettingsIncomer) & "A" & If(CType(_db, db).DeviceInIncomerSC.HasSettings, " (Set to " & myRound(CType(_db, db).DeviceInIncomerSC.getIr(CType(_db, db).DeviceSettingsIncomer, False, False), 2) & "A)", "")
+                    row.Item("PD_description") &= vbCrLf & "Incomer: " & CType(_db, db).DeviceInIncomerSC.DescriptionWithManufacturer & " " & CType(_db, db).DeviceInIncomerSC.RatingForReport(CType(_db, db).DeviceSettingsIncomer) & "A" & If(CType(_db, db).DeviceInIncomerSC.HasSettings, " (Set to " & myRound(CType(_db, db).DeviceInIncomerSC.getIr(CType(_db, db).DeviceSettingsIncomer, False, False), 2) & "A)", "")
                 Else
-                    row.Item("PD_description") &= vbCrLf & "Incomer: " & _db.DeviceInSC.DescriptionWithManufacturer & " " & _db.DeviceInSC.get_RatingForReport(_db.DeviceSettings) & "A" & If(_db.DeviceInSC.HasSettings, " (Set to " & myRound(_db.DeviceInSC.getIr(_db.DeviceSettings, False, False), 2) & "A)", "")
+                    row.Item("PD_description") &= vbCrLf & "Incomer: " & _db.DeviceInSC.DescriptionWithManufacturer & " " & _db.DeviceInSC.RatingForReport(_db.DeviceSettings) & "A" & If(_db.DeviceInSC.HasSettings, " (Set to " & myRound(_db.DeviceInSC.getIr(_db.DeviceSettings, False, False), 2) & "A)", "")
                 End If
 
             End If
         End If
-        If element.useCPD AndAlso element.DeviceInSC.MotorR > 0 AndAlso element.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.motor Then
-            row.device_rating = If(element.ParallelProtection > 1, element.ParallelProtection & "x", "") & element.DeviceInSC.get_RatingForReport(element.DeviceSettings)
+        If element.useCPD AndAlso element.DeviceInSC.MotorR > 0 AndAlso element.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MPCB Then
+            row.device_rating = If(element.ParallelProtection > 1, element.ParallelProtection & "x", "") & element.DeviceInSC.RatingForReport(element.DeviceSettings)
         End If
         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element Then
             If Not element.TypeElement Is Nothing AndAlso element.TypeElement.IsMotor AndAlso element.UseMotorStarter Then
@@ -1945,7 +1945,7 @@ verify4:
         row.Item("PD_Earth_description") = element.RCDuseDescription
         row.mA = element.mAForReport
 
-        If element.useCPD AndAlso element.DeviceInSC.DeviceFamelyType <> DeviceType.EnumDeviceInType.motor Then
+        If element.useCPD AndAlso element.DeviceInSC.DeviceFamelyType <> DeviceType.EnumDeviceInType.MPCB Then
 
             If element.BiDir Then
                 row.Item("PD_description") &= " - Bidirectional"
@@ -1953,7 +1953,7 @@ verify4:
         ElseIf element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
             Dim db As db = element
             ' A db without its own CPD reports bidirectional from its incomer setting instead.
-            If db.useIncomerSC AndAlso db.DeviceInIncomerSC.DeviceFamelyType <> DeviceType.EnumDeviceInType.motor AndAlso db.BiDir_Incomer Then
+            If db.useIncomerSC AndAlso db.DeviceInIncomerSC.DeviceFamelyType <> DeviceType.EnumDeviceInType.MPCB AndAlso db.BiDir_Incomer Then
                 row.Item("PD_description") &= " - Bidirectional"
             End If
         End If
@@ -2130,7 +2130,7 @@ verify3:
         Else
             row.Item("Ib_N") = Math.Round(element.IB_N, 2)
         End If
-        If element.type = 3 AndAlso element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Three_phase Then
+        If element.type = 3 AndAlso element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso element.TypeElement.ThreePhaseSetting = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Three_phase Then
             row.Item("Ib_N") = "-"
 
         End If
@@ -2335,7 +2335,7 @@ verify7:
                 row.Item("KVAr_L1L2L3") = myRound(Qreact_L1 + Qreact_L2 + Qreact_L3, 2)
                 ' Removes the phase not named in nominal_phase from the totals. Example: 3 kW in
                 ' each phase variable on phases L1 and L2 gives a total of 6 kW, not 9.
-                If element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Two_phase Then
+                If element.TypeElement.ThreePhaseSetting = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Two_phase Then
                     If Not nominal_phase.Contains("1") Then
                         row.KVA_L1L2L3 = myRound(Preact_L2 + Preact_L3, 2)
                         row.KW_L1L2L3 = myRound(Pact_L2 + Pact_L3, 2)
@@ -2410,7 +2410,7 @@ verify7:
                 Else
                     vd_text = "Δημόσια παροχή άλλες χρήσεις:"
                 End If
-                If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso element.TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
+                If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                     If lang = "_en" Then
                         vd_text = "Public supply lighting:"
                     Else
@@ -2424,7 +2424,7 @@ verify7:
                 Else
                     vd_text = "Ιδιοτική παροχή άλλες χρήσεις:"
                 End If
-                If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso element.TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
+                If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                     If lang = "_en" Then
                         vd_text = "Private supply lighting:"
                     Else

@@ -315,7 +315,7 @@ a1:
                         Dim h1 As Hashtable = getCable(el.CableActualCode)
                         If el.useCPD Then
                             elrow.CPDType = el.DeviceInSC.DeviceFamelyType.ToString
-                            If el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCB OrElse el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.RCBO OrElse el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.SPD Then
+                            If el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCB OrElse el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.RCBO OrElse el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.HPMCB Then
                                 elrow.CPDTCChar = el.DeviceInSC.DeviceFamelyParent.MCBCurveType
                             ElseIf el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                                 elrow.CPDTCChar = "gC"
@@ -349,7 +349,7 @@ a1:
                                 Dim dbL As db = CType(el, db)
                                 If dbL.useIncomerSC Then
                                     elrow.CPDType = dbL.DeviceInIncomerSC.DeviceFamelyType.ToString
-                                    If dbL.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCB OrElse dbL.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.RCBO OrElse dbL.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.SPD Then
+                                    If dbL.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCB OrElse dbL.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.RCBO OrElse dbL.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.HPMCB Then
                                         elrow.CPDTCChar = dbL.DeviceInIncomerSC.DeviceFamelyParent.MCBCurveType
                                     ElseIf dbL.DeviceInIncomerSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                                         elrow.CPDTCChar = "gC"

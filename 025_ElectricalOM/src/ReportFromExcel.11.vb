@@ -423,7 +423,7 @@ Partial Public Class ReportFromExcel
                 OrElse element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.InFromModularSeriesExtended _
                 OrElse element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.injectionModular Then
                 Return element.DeviceInSC.DeviceFamelyParent.MCBCurveType
-            ElseIf element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.GENERIC_FUSE Then
+            ElseIf element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.Fuse Then
                 Dim loadtype = "gC"
                 If Not TypeOf element Is ElectricalOMCommon.db Then
                     If element.TypeElement.IsMotor Then
@@ -451,7 +451,7 @@ Partial Public Class ReportFromExcel
                 OrElse dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.InFromModularSeriesExtended _
                 OrElse dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.injectionModular Then
                     Return dbElement.DeviceInIncomerSC.DeviceFamelyParent.MCBCurveType
-                ElseIf dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.GENERIC_FUSE Then
+                ElseIf dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.Fuse Then
                     ' Inside this branch element is always a db, so a fuse incomer always gives
                     ' "gC".
                     Dim loadtype = "gC"

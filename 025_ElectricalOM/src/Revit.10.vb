@@ -140,7 +140,7 @@ Partial Public Module Revit
         ' A separate RCD's classification wins. Otherwise the RCBO type is used, but only when the
         ' protective device reports a residual rating above zero. Otherwise the value is "".
         ' DeviceInSC is read only when useCPD is true, because AndAlso short-circuits.
-        xel1.Add(New XElement("param", New XAttribute("name", "[eom] RCD Type"), New XAttribute("value", If(el.use_rcd, el.rcd_classification_type, If(el.useCPD AndAlso el.DeviceInSC.get_IDn_RCD(el.DeviceSettings) > 0, el._rcbo_type, "")))))
+        xel1.Add(New XElement("param", New XAttribute("name", "[eom] RCD Type"), New XAttribute("value", If(el.use_rcd, el.rcd_classification_type, If(el.useCPD AndAlso el.DeviceInSC.IDn_RCD(el.DeviceSettings) > 0, el._rcbo_type, "")))))
 
         ' YES when AFDD is both allowed and selected, or when the protective device itself has
         ' AFD. The text is uppercase, unlike the lowercase true/false used for IsDB.

@@ -290,7 +290,7 @@ Partial Public Module Revit
                     ' Each marker becomes a separator and the first numeric piece is the way,
                     ' so "12L1L2L3" gives 12. If no piece is numeric, the last piece is tried,
                     ' and an empty or non-numeric one ends in fail_waynum.
-                    Dim parts() As String = ID.Replace("L1", "!").Replace("L2", "!").Replace("L3", "!").Split("!", StringSplitOptions.None)
+                    Dim parts() As String = ID.Replace("L1", "!").Replace("L2", "!").Replace("L3", "!").Split({"!"}, StringSplitOptions.None)
                     Dim found As Boolean = False
                     For Each part As String In parts
                         If part.Length > 0 AndAlso IsNumeric(part) Then
@@ -308,7 +308,7 @@ Partial Public Module Revit
                 Phase = "L1L2L3"
             ElseIf ID.Contains("R") AndAlso ID.Contains("Y") AndAlso ID.Contains("B") Then
                 Try
-                    Dim parts() As String = ID.Replace("R", "!").Replace("Y", "!").Replace("B", "!").Split("!", StringSplitOptions.None)
+                    Dim parts() As String = ID.Replace("R", "!").Replace("Y", "!").Replace("B", "!").Split({"!"}, StringSplitOptions.None)
                     Dim found As Boolean = False
                     For Each part As String In parts
                         If part.Length > 0 AndAlso IsNumeric(part) Then
@@ -326,7 +326,7 @@ Partial Public Module Revit
                 Phase = "L1L2L3"
             ElseIf ID.Contains("R") AndAlso ID.Contains("W") AndAlso ID.Contains("B") Then
                 Try
-                    Dim parts() As String = ID.Replace("R", "!").Replace("W", "!").Replace("B", "!").Split("!", StringSplitOptions.None)
+                    Dim parts() As String = ID.Replace("R", "!").Replace("W", "!").Replace("B", "!").Split({"!"}, StringSplitOptions.None)
                     Dim found As Boolean = False
                     For Each part As String In parts
                         If part.Length > 0 AndAlso IsNumeric(part) Then
@@ -344,7 +344,7 @@ Partial Public Module Revit
                 Phase = "L1L2L3"
             ElseIf ID.Contains("A") AndAlso ID.Contains("B") AndAlso ID.Contains("C") Then
                 Try
-                    Dim parts() As String = ID.Replace("A", "!").Replace("B", "!").Replace("C", "!").Split("!", StringSplitOptions.None)
+                    Dim parts() As String = ID.Replace("A", "!").Replace("B", "!").Replace("C", "!").Split({"!"}, StringSplitOptions.None)
                     Dim found As Boolean = False
                     For Each part As String In parts
                         If part.Length > 0 AndAlso IsNumeric(part) Then
@@ -461,7 +461,7 @@ Partial Public Module Revit
                 End Try
             ElseIf ID.Length > 0 AndAlso ID.Contains(",") Then
                 Try
-                    Dim parts() As String = ID.Split(",", StringSplitOptions.None)
+                    Dim parts() As String = ID.Split({","}, StringSplitOptions.None)
                     If IsNumeric(parts(0)) Then
                         WayNumber = CInt(parts(0))
                     End If

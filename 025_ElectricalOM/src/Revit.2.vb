@@ -338,7 +338,7 @@ Partial Public Module Revit
                                 ' Only the type of this new supply is used. The instance is
                                 ' replaced by the one _create_new_supply_from_scratch returns.
                                 supply = New supply
-                                supply.type = element.EnumElectricalElementType.three_phase
+                                supply.type = element.EnumType.ThreePhase
                                 supply.Text = "Supply"
                                 supply = _main._schematics_control._ptr_root._create_new_supply_from_scratch(supply.type)
                                 supply.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.IndustrialPremises
@@ -482,7 +482,7 @@ Partial Public Module Revit
                                 ' trio of spares (3P, N, PE) for the incoming supply. The Count >=
                                 ' 3 test guards the Nodes.Count - 3 reads. With fewer nodes, the
                                 ' single-spare branch below is taken even for three-phase.
-                                If sp_node.type = element.EnumElectricalElementType.three_phase AndAlso sp_node.Nodes.Count >= 3 Then
+                                If sp_node.type = element.EnumType.ThreePhase AndAlso sp_node.Nodes.Count >= 3 Then
                                     Dim _add_spars As Boolean = True
                                     ' An existing trailing trio is reused unless its first spare
                                     ' is already occupied by a switchboard. In that case a fresh
@@ -727,7 +727,7 @@ Partial Public Module Revit
 
                                     sel._index = new_db.Nodes.Count - 1
                                     If new_db.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Db AndAlso DirectCast(new_db, db).isSwitchboard = False Then
-                                        If DirectCast(new_db, db).type = element.EnumElectricalElementType.three_phase Then
+                                        If DirectCast(new_db, db).type = element.EnumType.ThreePhase Then
                                             Dim _add_spars As Boolean = True
                                             If TypeOf new_db.Nodes.Item(new_db.Nodes.Count - 3) Is spare AndAlso TypeOf new_db.Nodes.Item(new_db.Nodes.Count - 2) Is spare AndAlso TypeOf new_db.Nodes.Item(new_db.Nodes.Count - 1) Is spare Then
                                                 _add_spars = CType(new_db.Nodes.Item(new_db.Nodes.Count - 3), spare).OccupiedBySwitchboard

@@ -170,7 +170,7 @@ Public Class RevitSyncActiveProfile
                         Dim W_ID As String = family.Attribute("W_ID").Value
                         ' Only the text before the first "|" is used. A value with no "|" is used
                         ' whole.
-                        Dim _StandardForCable As String = family.Attribute("W").Value.Split("|", StringSplitOptions.None)(0)
+                        Dim _StandardForCable As String = family.Attribute("W").Value.Split({"|"}, StringSplitOptions.None)(0)
                         Dim _CPC_INST As String = family.Attribute("CPC_INST").Value
 
                         circuit.cable = CInt(W_ID)

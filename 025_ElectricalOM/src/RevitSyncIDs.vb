@@ -15,9 +15,9 @@ Public Class RevitSyncIDs
                 ' Fewer than four colon-separated parts throws and shows the message, but boxes
                 ' filled before the failure keep their new text. A name containing a colon is cut
                 ' at that colon.
-                textBox1.Text = Text.Split(":", StringSplitOptions.None)(1)
-                textBox2.Text = Text.Split(":", StringSplitOptions.None)(2)
-                TextBox3.Text = Text.Split(":", StringSplitOptions.None)(3)
+                textBox1.Text = Text.Split({":"}, StringSplitOptions.None)(1)
+                textBox2.Text = Text.Split({":"}, StringSplitOptions.None)(2)
+                TextBox3.Text = Text.Split({":"}, StringSplitOptions.None)(3)
                 Label3.Visible = True
                 TextBox3.Visible = True
                 RaiseEvent OnChange()

@@ -197,7 +197,7 @@ Module TySoftExport
             xTR.SetElementValue("EARTHFAULT", Math.Round(element.ZsOnEarthFault * 0.8, 2))
 
             ' RCD checks
-            Dim MCBRCB As Boolean = element.useCPD AndAlso element.DeviceInSC.get_IDn_RCD(element.DeviceSettings) > 0
+            Dim MCBRCB As Boolean = element.useCPD AndAlso element.DeviceInSC.IDn_RCD(element.DeviceSettings) > 0
             ' A separate RCD takes precedence. Otherwise a protective device with a residual
             ' rating above zero also reads from DeviceInRCD. Any other device leaves the fields
             ' empty.

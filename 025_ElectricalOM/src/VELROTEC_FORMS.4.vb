@@ -43,11 +43,11 @@ Partial Public Class VELROTEC_FORMS
                                 ' This adds the element's num, which can exceed one circuit per
                                 ' element, unlike the circuit counters below.
                                 elementsCalced += CType(x, element).num
-                                If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And (CType(x, element).kind = "0" Or CType(x, element).kind = "26") Then
+                                If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase And (CType(x, element).kind = "0" Or CType(x, element).kind = "26") Then
                                     LightCircuitCount += 1
                                 End If
 
-                                If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And CType(x, element).kind = "1" Then
+                                If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase And CType(x, element).kind = "1" Then
                                     RingSocketsCount += 1
                                 End If
 
@@ -56,11 +56,11 @@ Partial Public Class VELROTEC_FORMS
                                 ' type data: a non-ring circuit in that diversity category counts
                                 ' as radial.
                                 If IsNumeric(CType(x, element).kind) Then
-                                    If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And CType(x, element).kind >= 2 And CType(x, element).kind <= 7 Then
+                                    If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase And CType(x, element).kind >= 2 And CType(x, element).kind <= 7 Then
                                         RadialSocketsCount += 1
                                     End If
                                 Else
-                                    If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit Then
+                                    If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase Then
                                         If Not CType(x, element).TypeElement.RingCircuit Then
                                             If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories._7_2_2b_Prizes_AllOtherCircuits Then
                                                 RadialSocketsCount += 1
@@ -71,9 +71,9 @@ Partial Public Class VELROTEC_FORMS
 
                                 ' Kind 9 always counts as a three-phase socket. Other three-phase
                                 ' circuits count only if non-ring and in that diversity category.
-                                If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p And CType(x, element).kind = "9" Then
+                                If CType(x, element).type = Tree.TreeNode.EnumType.ThreePhase And CType(x, element).kind = "9" Then
                                     ThreePhSocketsCount += 1
-                                ElseIf CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p Then
+                                ElseIf CType(x, element).type = Tree.TreeNode.EnumType.ThreePhase Then
                                     If Not CType(x, element).TypeElement.RingCircuit Then
                                         If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories._7_2_2b_Prizes_AllOtherCircuits Then
                                             ThreePhSocketsCount += 1
@@ -110,15 +110,15 @@ Partial Public Class VELROTEC_FORMS
 
                                 ' These kinds use their actual load in kVA instead of a fixed
                                 ' step. For 4600 W at pf 0.92 and efficiency 1, that is 5 kVA.
-                                If isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And kind = "25") Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p And (kind = "7" Or kind = "8" Or kind = "11")) Then
+                                If isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumType.SinglePhase And kind = "25") Or (type = Tree.TreeNode.EnumType.ThreePhase And (kind = "7" Or kind = "8" Or kind = "11")) Then
                                     perCircuitProtection = CType(x, element).getWatts / (CType(x, element).pf * CType(x, element).MotorEfficiency) / 1000
-                                ElseIf CType(x, element).Inn <= 6 And Not (isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And kind = "25") Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p And (kind = "7" Or kind = "8" Or kind = "11"))) Then
+                                ElseIf CType(x, element).Inn <= 6 And Not (isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumType.SinglePhase And kind = "25") Or (type = Tree.TreeNode.EnumType.ThreePhase And (kind = "7" Or kind = "8" Or kind = "11"))) Then
                                     perCircuitProtection = 1.5
-                                ElseIf CType(x, element).Inn <= 16 And Not (isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And kind = "25") Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p And (kind = "7" Or kind = "8" Or kind = "11"))) Then
+                                ElseIf CType(x, element).Inn <= 16 And Not (isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumType.SinglePhase And kind = "25") Or (type = Tree.TreeNode.EnumType.ThreePhase And (kind = "7" Or kind = "8" Or kind = "11"))) Then
                                     perCircuitProtection = 3
-                                ElseIf CType(x, element).Inn <= 20 And Not (isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And kind = "25") Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p And (kind = "7" Or kind = "8" Or kind = "11"))) Then
+                                ElseIf CType(x, element).Inn <= 20 And Not (isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumType.SinglePhase And kind = "25") Or (type = Tree.TreeNode.EnumType.ThreePhase And (kind = "7" Or kind = "8" Or kind = "11"))) Then
                                     perCircuitProtection = 4
-                                ElseIf (CType(x, element).Inn <= 32 Or CType(x, element).Inn <= 30) And Not (isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And kind = "25") Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p And (kind = "7" Or kind = "8" Or kind = "11"))) Then
+                                ElseIf (CType(x, element).Inn <= 32 Or CType(x, element).Inn <= 30) And Not (isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumType.SinglePhase And kind = "25") Or (type = Tree.TreeNode.EnumType.ThreePhase And (kind = "7" Or kind = "8" Or kind = "11"))) Then
                                     perCircuitProtection = 6
                                 Else
                                     ' Above the fixed steps the value is Inn/5 rounded to whole
@@ -144,20 +144,20 @@ Partial Public Class VELROTEC_FORMS
 
                                 elementsCalced += CType(x, element).num
 
-                                If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And (CType(x, element).kind = "0" Or CType(x, element).kind = "26") Then
+                                If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase And (CType(x, element).kind = "0" Or CType(x, element).kind = "26") Then
                                     LightCircuitCount += 1
                                 End If
 
-                                If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And CType(x, element).kind = "1" Then
+                                If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase And CType(x, element).kind = "1" Then
                                     RingSocketsCount += 1
                                 End If
 
                                 If IsNumeric(CType(x, element).kind) Then
-                                    If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And CType(x, element).kind >= 2 And CType(x, element).kind <= 7 Then
+                                    If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase And CType(x, element).kind >= 2 And CType(x, element).kind <= 7 Then
                                         RadialSocketsCount += 1
                                     End If
                                 Else
-                                    If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit Then
+                                    If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase Then
                                         If Not CType(x, element).TypeElement.RingCircuit Then
                                             If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories._7_2_2b_Prizes_AllOtherCircuits Then
                                                 RadialSocketsCount += 1
@@ -166,9 +166,9 @@ Partial Public Class VELROTEC_FORMS
                                     End If
                                 End If
 
-                                If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p And CType(x, element).kind = "9" Then
+                                If CType(x, element).type = Tree.TreeNode.EnumType.ThreePhase And CType(x, element).kind = "9" Then
                                     ThreePhSocketsCount += 1
-                                ElseIf CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p Then
+                                ElseIf CType(x, element).type = Tree.TreeNode.EnumType.ThreePhase Then
                                     If Not CType(x, element).TypeElement.RingCircuit Then
                                         If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories._7_2_2b_Prizes_AllOtherCircuits Then
                                             ThreePhSocketsCount += 1
@@ -177,7 +177,7 @@ Partial Public Class VELROTEC_FORMS
                                 End If
 
                                 'powerPerCircuit calculation
-                                If CType(x, element).type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And (CType(x, element).kind = "0" Or CType(x, element).kind = "26") Then
+                                If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase And (CType(x, element).kind = "0" Or CType(x, element).kind = "26") Then
                                     ' Lighting takes a flat 100 W per point on its own phase. A
                                     ' lighting element of any colour other than these three adds
                                     ' no power.
@@ -192,7 +192,7 @@ Partial Public Class VELROTEC_FORMS
                                         powers("L3X") += 100 * CType(x, element).num
                                         powers("L3Y") += 0
                                     End If
-                                ElseIf Not (isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And kind = "25") Or (type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p And (kind = "7" Or kind = "8" Or kind = "11"))) Then
+                                ElseIf Not (isElementHMEquipment(kind, type) Or (type = Tree.TreeNode.EnumType.SinglePhase And kind = "25") Or (type = Tree.TreeNode.EnumType.ThreePhase And (kind = "7" Or kind = "8" Or kind = "11"))) Then
                                     ' perCirc_power is powerPerCircuit in watts, for example 16 A
                                     ' gives 3 kVA and 3000 W.
                                     Dim perCirc_power As Integer = 0
@@ -299,7 +299,7 @@ Partial Public Class VELROTEC_FORMS
                 Dim showElementsCalced As Boolean = False
                 ' And binds tighter than Or, so this matches three exact pairs: three-phase kind
                 ' 9, and single-phase kinds 1 and 2.
-                If type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit3p And kind = "9" Or type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And kind = "1" Or type = Tree.TreeNode.EnumElectricalElementType.FinalCircuit And kind = "2" Then
+                If type = Tree.TreeNode.EnumType.ThreePhase And kind = "9" Or type = Tree.TreeNode.EnumType.SinglePhase And kind = "1" Or type = Tree.TreeNode.EnumType.SinglePhase And kind = "2" Then
                     showElementsCalced = True
                 End If
 

@@ -28,7 +28,7 @@ Partial Module load_data_tables17
         TABLES(codeB).ITEM(Method & "/" & TABLES(codeA).item(Method).item(i)).add(x)
         i = i + 1
     End Sub
-    Friend Sub AddVdOther(ByVal TABLES As Hashtable, ByVal codeA As String, ByVal codeB As String, ByVal Method As String, ByRef i As Integer, ByVal r As Double, ByVal x As Double, ByVal multiplier As Double)
+    Friend Sub AddVdOther(ByVal TABLES As Hashtable, ByVal codeA As String, ByVal codeB As String, ByVal Method As String, ByRef i As Integer, ByVal r As Double, Optional ByVal x As Double = 0, Optional ByVal multiplier As Double = 1)
 
 
 

@@ -89,7 +89,7 @@ Partial Public Class main
 
     End Sub
 
-    Public Sub _perform_swap_procedure(ByVal _drop_node As element, ByVal _target_node As element, Optional ByVal _spare_pages As Boolean = False) Implements IUndoRedo._perform_swap_procedure
+    Public Sub _perform_swap_procedure(ByVal _drop_node As element, ByVal _target_node As element, Optional ByVal _spare_pages As Boolean = False)
 
         Dim circuit_drop As CircuitOM = CType(_drop_node, TreeNode).ExtendedTag
         Dim circuit_target As CircuitOM = CType(_target_node, TreeNode).ExtendedTag
@@ -255,7 +255,7 @@ Partial Public Class main
     ''' The indexes come in directly rather than from tree nodes, and only the dropped circuit gets
     ''' index-change, supply and orientation handling.
     ''' </summary>
-    Public Sub _perform_swap_for_section(ByVal _drop_node As element, ByVal _old_index As UInteger, ByVal _new_index As UInteger, Optional ByVal _spare_pages As Boolean = False) Implements IUndoRedo._perform_swap_for_section
+    Public Sub _perform_swap_for_section(ByVal _drop_node As element, ByVal _old_index As UInteger, ByVal _new_index As UInteger, Optional ByVal _spare_pages As Boolean = False)
 
         Dim circuit_drop As CircuitOM = CType(_drop_node, TreeNode).ExtendedTag
         Dim section_drop As db = _drop_node.Parent

@@ -782,7 +782,7 @@ Partial Public Class main
                                 ' Parallel gL fuses count as one device of count × rating ×
                                 ' derating, so 2 fuses of 40 A with derating 0.9 give 72 A. A
                                 ' device with settings uses its Ir instead.
-                                If devIn.DeviceFamelyType = EnumDeviceInType.FuseGl Then
+                                If devIn.DeviceFamelyType = EnumDeviceInType.Fuse Then
                                     If ActiveSupply.HVParallelProtection > 1 Then
                                         iir *= ActiveSupply.HVParallelProtection * ActiveSupply.HVParallelProtectionDerating
                                     End If
@@ -1167,7 +1167,7 @@ Partial Public Class main
                                                 Dim devIn As DeviceIn = CurrSupply.HVProtectionDeviceIn
                                                 If Not devIn Is Nothing Then
                                                     Dim iir = devIn.Rating
-                                                    If devIn.DeviceFamelyType = EnumDeviceInType.FuseGl Then
+                                                    If devIn.DeviceFamelyType = EnumDeviceInType.Fuse Then
                                                         If CurrSupply.HVParallelProtection > 1 Then
                                                             iir *= CurrSupply.HVParallelProtection * CurrSupply.HVParallelProtectionDerating
                                                         End If

@@ -329,7 +329,7 @@ Partial Public Class main
         Next
     End Sub
 
-    Public Sub _clear_undo_history()
+    Public Sub _clear_undo_history() Implements ElectricalOMCommon.Undo.IUndoHistoryOwner._clear_undo_history
         Me.UndoHistory.ClearAll()
     End Sub
 

@@ -85,12 +85,12 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
             _select_main_coupled_section()
 
             ' Spare ways cannot be cut.
-            If (TreeView1.selectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.Spare) Then Exit Sub
-            If TreeView1.selectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.Supply Then
+            If (TreeView1.selectedNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Spare) Then Exit Sub
+            If TreeView1.selectedNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
                 Dim ss As supply = TreeView1.selectedNode
                 ' A supply whose first child is a spare cannot be cut when its switchboard has at
                 ' most one supply.
-                If ss.Nodes.Count > 0 AndAlso ss.Nodes(0).TreeNodeType = TreeNode.EnumTreeNodeType.Spare Then
+                If ss.Nodes.Count > 0 AndAlso ss.Nodes(0).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Spare Then
                     Dim sp As spare = ss.Nodes(0)
                     If Not sp.Switchboard Is Nothing AndAlso CType(sp.Switchboard, SwitchBoardOM).Supplies.Count <= 1 Then
                         MessageBox.Show("Is not allowed to remove this supply. You can hide the source from schematic functions.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
@@ -107,10 +107,10 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
             End If
 
             ' Captured before removal and reselected afterwards, unless a branch clears it.
-            Dim parent As TreeNode = TreeView1.selectedNode.Parent
+            Dim parent As ElectricalOMCommon.Tree.TreeNode = TreeView1.selectedNode.Parent
                 Dim c As element
                 Dim tp As Integer
-                If TreeView1.selectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.Element Then
+                If TreeView1.selectedNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Element Then
                 c = New element
                 c = copy_element(TreeView1.selectedNode, True, True, Nothing, False)
                 ' tp is PhPh for type 1 items and 0 otherwise. It later decides whether conductors
@@ -119,7 +119,7 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
                 Functions._MainForm.paste(0) = c
 
 
-                ElseIf TreeView1.selectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.DB Then
+                ElseIf TreeView1.selectedNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
                 Dim db_new As New db
                 ' Mark whole coupled section for copy from the selected board
                 _copying_coupled_arrangement = True
@@ -137,7 +137,7 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
                 End Try
                     Functions._MainForm.paste(0) = db_new
                     tp = If(db_new.type = 1, db_new.PhPh, 0)
-                ElseIf TreeView1.selectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.Supply Then
+                ElseIf TreeView1.selectedNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
                     Dim ss As New supply
                     ss = TreeView1.selectedNode
                     ' Mark whole coupled section for copy
@@ -178,7 +178,7 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
             Dim un As Integer
             ' Under a macro un stays 0 and no undo group is opened here.
             If Not TreeView1.UnderMacroAction Then un = BeginUndo("Cut", True, False)
-            Dim selectedNodeAfterCutRef As TreeNode = TreeView1.selectedNode
+            Dim selectedNodeAfterCutRef As ElectricalOMCommon.Tree.TreeNode = TreeView1.selectedNode
             ' Only the DB and supply branches set this flag. It is cleared before use so the next
             ' cut does not inherit it.
             If _cutting_coupled_arrangement Then
@@ -207,7 +207,7 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
                 Exit Sub
             End If
 
-                If selectedNodeAfterCutRef.TreeNodeType = TreeNode.EnumTreeNodeType.Supply Then
+                If selectedNodeAfterCutRef.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
 
                 ' Cutting the local supply also resets the pending recalculation list.
                 If selectedNodeAfterCutRef Is Me._LocalActiveSupplyForCalcs Then
@@ -291,7 +291,7 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
             ' rerun after the removal.
             Dim klist As New List(Of CircuitOM)
             Dim canhandled As Boolean = True
-            If selectedNodeAfterCutRef.TreeNodeType = TreeNode.EnumTreeNodeType.DB Then
+            If selectedNodeAfterCutRef.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
                 Me.DeleteKeepSwitcboardsWithMultiSupplies(selectedNodeAfterCutRef, klist, Nothing)
                 ' DeleteKeepSwitcboardsWithMultiSupplies has detached the node. canhandled = False
                 ' skips the spare replacement, and the copy already in paste(0) is kept.
@@ -307,7 +307,7 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
 
                 End If
             End If
-            If selectedNodeAfterCutRef.TreeNodeType = TreeNode.EnumTreeNodeType.DB AndAlso Not selectedNodeAfterCutRef.Parent Is Nothing AndAlso selectedNodeAfterCutRef.Parent.TreeNodeType = TreeNode.EnumTreeNodeType.supply Then
+            If selectedNodeAfterCutRef.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB AndAlso Not selectedNodeAfterCutRef.Parent Is Nothing AndAlso selectedNodeAfterCutRef.Parent.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.supply Then
 
 
                     SkipTreeSelect = True
@@ -318,7 +318,7 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
                         selectedNodeAfterCutRef.Parent.Remove()
                         parent = Nothing
                     Else
-                        If Not selectedNodeAfterCutRef.Tag Is Nothing AndAlso CType(selectedNodeAfterCutRef, db).isSwitchboard AndAlso Not CType(selectedNodeAfterCutRef, db).BusBarTrunkingSystem AndAlso Not CType(selectedNodeAfterCutRef, db).BusBarTrunkingSection AndAlso CType(selectedNodeAfterCutRef, TreeNode).Tag.Internal._side_b_visible = vdFigure.VisibilityEnum.Invisible Then
+                        If Not selectedNodeAfterCutRef.Tag Is Nothing AndAlso CType(selectedNodeAfterCutRef, db).isSwitchboard AndAlso Not CType(selectedNodeAfterCutRef, db).BusBarTrunkingSystem AndAlso Not CType(selectedNodeAfterCutRef, db).BusBarTrunkingSection AndAlso CType(selectedNodeAfterCutRef, ElectricalOMCommon.Tree.TreeNode).Tag.Internal._side_b_visible = vdFigure.VisibilityEnum.Invisible Then
                         selectedNodeAfterCutRef.Parent.Remove()
                         parent = Nothing
                     Else
@@ -348,7 +348,7 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
 
                     Exit Sub
                 End If
-                If selectedNodeAfterCutRef.TreeNodeType = TreeNode.EnumTreeNodeType.DB AndAlso Not selectedNodeAfterCutRef.Parent Is Nothing AndAlso selectedNodeAfterCutRef.Parent.TreeNodeType = TreeNode.EnumTreeNodeType.DB AndAlso CType(selectedNodeAfterCutRef.Parent, db).isSwitchboard Then
+                If selectedNodeAfterCutRef.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB AndAlso Not selectedNodeAfterCutRef.Parent Is Nothing AndAlso selectedNodeAfterCutRef.Parent.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB AndAlso CType(selectedNodeAfterCutRef.Parent, db).isSwitchboard Then
 
 
                     SkipTreeSelect = True
@@ -401,7 +401,7 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
                 End If
 
                 ' Circuits on a switchboard leave no spare behind; they are simply removed.
-                If selectedNodeAfterCutRef.TreeNodeType = TreeNode.EnumTreeNodeType.Element AndAlso CType(selectedNodeAfterCutRef.Parent, db).isSwitchboard Then
+                If selectedNodeAfterCutRef.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Element AndAlso CType(selectedNodeAfterCutRef.Parent, db).isSwitchboard Then
 
                     Me.SkipTreeSelect = True
                     PelmeRa.Layouts.Algo._removing_circuits = True

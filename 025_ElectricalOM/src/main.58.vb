@@ -131,10 +131,10 @@ Partial Public Class main
                                 t.protection_KA = db.DeviceInIncomerSC.Icu415
                                 t.VELROTECZs = db.VELROTECZe
                                 t._CPDPoles = db._CPDPoles
-                                If db.useIncomerSC AndAlso db.DeviceInIncomerSC.get_IDn_RCD(db.DeviceSettingsIncomer) > 0 Then
-                                    t._IDn_RCD = db.DeviceInIncomerSC.get_IDn_RCD(db.DeviceSettingsIncomer)
+                                If db.useIncomerSC AndAlso db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer) > 0 Then
+                                    t._IDn_RCD = db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer)
                                     t._Inn_RCD = db._IncomerInn_RCD
-                                    t.AHKmA = db.DeviceInIncomerSC.get_IDn_RCD(db.DeviceSettingsIncomer)
+                                    t.AHKmA = db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer)
                                     ' getRCDTime is scaled by 1000, the same factor applied to the
                                     ' adjustable seconds at 169. For example, 0.3 s becomes 300.
                                     t.VELROTECTime = getRCDTime(db.DeviceInIncomerSC, t.Ief, db.DeviceSettingsIncomer) * 1000
@@ -146,8 +146,8 @@ Partial Public Class main
                                 t.protection_KA = db.DeviceInSC.Icu415
                                 t.VELROTECZs = db.VELROTECZe
                                 t._CPDPoles = db._CPDPoles
-                                If db._useCPD AndAlso db.DeviceInSC.get_IDn_RCD(db.DeviceSettings) > 0 Then
-                                    t.AHKmA = db.DeviceInSC.get_IDn_RCD(db.DeviceSettings)
+                                If db._useCPD AndAlso db.DeviceInSC.IDn_RCD(db.DeviceSettings) > 0 Then
+                                    t.AHKmA = db.DeviceInSC.IDn_RCD(db.DeviceSettings)
                                     t.VELROTECTime = getRCDTime(db.DeviceInSC, t.Ief, db.DeviceSettings) * 1000
                                 End If
                             ElseIf ActiveSupply.UseEACProtection AndAlso ActiveSupply.EACProtectionDeviceIn IsNot Nothing Then
@@ -164,7 +164,7 @@ Partial Public Class main
                         ' reports no residual current. The incomer earth RCD wins over the board's
                         ' own RCD.
                         If t.use_rcd = False Then
-                            If t._useCPD AndAlso t.DeviceInSC.get_IDn_RCD(t.DeviceSettings) > 0 Then
+                            If t._useCPD AndAlso t.DeviceInSC.IDn_RCD(t.DeviceSettings) > 0 Then
                                 'ok
                             Else
                                 If t.SPD Then
@@ -218,8 +218,8 @@ Partial Public Class main
                             db.Inn = db.DeviceInIncomerSC.Rating
                             db.protection_KA = db.DeviceInIncomerSC.Icu415
                             db.VELROTECZs = db.VELROTECZe
-                            If db.useIncomerSC AndAlso db.DeviceInIncomerSC.get_IDn_RCD(db.DeviceSettingsIncomer) > 0 Then
-                                db.AHKmA = db.DeviceInIncomerSC.get_IDn_RCD(db.DeviceSettingsIncomer)
+                            If db.useIncomerSC AndAlso db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer) > 0 Then
+                                db.AHKmA = db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer)
                                 db.VELROTECTime = getRCDTime(db.DeviceInIncomerSC, db.Ief, db.DeviceSettingsIncomer) * 1000
                             End If
                         ElseIf ActiveSupply.UseEACProtection AndAlso ActiveSupply.EACProtectionDeviceIn IsNot Nothing Then
@@ -239,8 +239,8 @@ Partial Public Class main
                                     db.Inn = ele_out.DeviceInSC.Rating
                                     db.protection_KA = ele_out.DeviceInSC.Icu415
                                     db.VELROTECZs = ele_out.VELROTECZe
-                                    If ele_out.DeviceInSC.get_IDn_RCD(ele_out.DeviceSettings) > 0 Then
-                                        db.AHKmA = ele_out.DeviceInSC.get_IDn_RCD(ele_out.DeviceSettings)
+                                    If ele_out.DeviceInSC.IDn_RCD(ele_out.DeviceSettings) > 0 Then
+                                        db.AHKmA = ele_out.DeviceInSC.IDn_RCD(ele_out.DeviceSettings)
                                         db.VELROTECTime = getRCDTime(ele_out.DeviceInSC, ele_out.Ief, ele_out.DeviceSettings) * 1000
                                     Else
                                         If ele_out._use_rcd Then
@@ -265,8 +265,8 @@ Partial Public Class main
                                         db.Inn = ele_out.DeviceInIncomerSC.Rating
                                         db.protection_KA = ele_out.DeviceInIncomerSC.Icu415
                                         db.VELROTECZs = ele_out.VELROTECZe
-                                        If ele_out.useIncomerSC AndAlso ele_out.DeviceInIncomerSC.get_IDn_RCD(ele_out.DeviceSettingsIncomer) > 0 Then
-                                            db.AHKmA = ele_out.DeviceInIncomerSC.get_IDn_RCD(ele_out.DeviceSettingsIncomer)
+                                        If ele_out.useIncomerSC AndAlso ele_out.DeviceInIncomerSC.IDn_RCD(ele_out.DeviceSettingsIncomer) > 0 Then
+                                            db.AHKmA = ele_out.DeviceInIncomerSC.IDn_RCD(ele_out.DeviceSettingsIncomer)
                                             db.VELROTECTime = getRCDTime(ele_out.DeviceInIncomerSC, ele_out.Ief, ele_out.DeviceSettingsIncomer) * 1000
                                         End If
                                     End If

@@ -22,7 +22,7 @@ Partial Public Class main
     Inherits Form
     Implements IUndoRedo, IUndoHistoryOwner
 
-    Public Sub AddUndoItem(ByVal _item As IUndoRedo) Implements IUndoRedo.AddUndoItem
+    Public Sub AddUndoItem(ByVal _item As IUndoRedo)
         ' Items arriving outside a BeginUndo/EndUndo pair are dropped, not recorded.
         If underUndoInner = False Then Exit Sub
 

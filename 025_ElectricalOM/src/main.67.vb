@@ -20,7 +20,7 @@ Partial Public Class main
     Inherits Form
 
 
-    Public Sub ActivateAutoNodeOpenSwitchSpare(_spare As spare, Optional silent As Boolean = False)
+    Public Sub ActivateAutoNodeOpenSwitchSpare(_spare As ElectricalOMCommon.spare, Optional silent As Boolean = False)
 
         If _schematics_control._ptr_root._energise_dead_tie_board(TryCast(_spare.Switchboard, SwitchBoardOM)) Then
             Exit Sub

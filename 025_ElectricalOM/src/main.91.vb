@@ -474,7 +474,7 @@ jump:
     ''' Does nothing until a discrimination study control exists. The device is highlighted only
     ''' when a node is given.
     ''' </summary>
-    Public Sub plotFault(ByVal f As Double, ByVal el As ElectricalOMCommon.Tree.TreeNode, Optional ByVal origin As CurveViewer.CurveInstance.EnumDeviceInOrigin = CurveViewer.CurveInstance.EnumDeviceInOrigin.NONE)
+    Public Sub plotFault(ByVal f As Double, ByVal el As ElectricalOMCommon.Tree.TreeNode, Optional ByVal origin As CurveViewer.CurveInstance.EnumDeviceInOrigin = CurveViewer.CurveInstance.EnumDeviceInOrigin.NA)
         If DiscriminationStudyControl1 IsNot Nothing Then
             DiscriminationStudyControl1.PdViewer1.CurveViewer1.plotFault(f)
             If el IsNot Nothing Then DiscriminationStudyControl1.PdViewer1.CurveViewer1.HilightDevice(el, origin)

@@ -28,45 +28,45 @@ Public Module mv_cables
     Public Sub init_mv_installations()
 
 
-        Dim myCat As InstallationMethod.EnumInstallationMethodCategory = InstallationMethod.EnumInstallationMethodCategory.BuriedInTheGround
+        Dim myCat As InstallationMethod.EnumInstallationMethodCategory = InstallationMethod.EnumInstallationMethodCategory.InGround
 
-        Dim key As InstallationMethod.EnumMVInstallationMethodKey = InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectlyInTheGround_Trefoil
+        Dim key As InstallationMethod.EnumMVInstallationMethodKey = InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundTrefoil
         ' Each method is stored under the same key it is constructed with. Keep the two in step
         ' when adding an entry, because the cable tables fetch methods by this dictionary key.
-        MVInstallations.Add(key, New InstallationMethod("Buried directly in the ground - Trefoil", InstallationMethod.EnumInstallationMethodCategory.BuriedInTheGround, key))
+        MVInstallations.Add(key, New InstallationMethod("Buried directly in the ground - Trefoil", InstallationMethod.EnumInstallationMethodCategory.InGround, key))
 
-        key = InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectlyInTheGround_Flat
-        MVInstallations.Add(key, New InstallationMethod("Buried directly in the ground - Flat spaced", InstallationMethod.EnumInstallationMethodCategory.BuriedInTheGround, key))
+        key = InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundFlatSpaced
+        MVInstallations.Add(key, New InstallationMethod("Buried directly in the ground - Flat spaced", InstallationMethod.EnumInstallationMethodCategory.InGround, key))
 
-        key = InstallationMethod.EnumMVInstallationMethodKey.SingleWayDucts_Trefoil
-        MVInstallations.Add(key, New InstallationMethod("In single-way ducts - Trefoil ducts", InstallationMethod.EnumInstallationMethodCategory.BuriedInTheGround, key))
+        key = InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundDuctsTrefoil
+        MVInstallations.Add(key, New InstallationMethod("In single-way ducts - Trefoil ducts", InstallationMethod.EnumInstallationMethodCategory.InGround, key))
 
-        key = InstallationMethod.EnumMVInstallationMethodKey.SingleWayDucts_Flat
-        MVInstallations.Add(key, New InstallationMethod("In single-way ducts - Flat touching ducts", InstallationMethod.EnumInstallationMethodCategory.BuriedInTheGround, key))
+        key = InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundDuctsFlatTouching
+        MVInstallations.Add(key, New InstallationMethod("In single-way ducts - Flat touching ducts", InstallationMethod.EnumInstallationMethodCategory.InGround, key))
 
         ' This key, BuriedDuct and plain InAir carry no trefoil or flat arrangement. Only the
         ' three-core tables use them. The single-core tables use the arrangement-specific keys, so
         ' a lookup by key finds cables of one family only.
-        key = InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectInGround
-        MVInstallations.Add(key, New InstallationMethod("Buried direct in ground", InstallationMethod.EnumInstallationMethodCategory.BuriedInTheGround, key))
+        key = InstallationMethod.EnumMVInstallationMethodKey.MultiCoreGroundDirect
+        MVInstallations.Add(key, New InstallationMethod("Buried direct in ground", InstallationMethod.EnumInstallationMethodCategory.InGround, key))
 
-        key = InstallationMethod.EnumMVInstallationMethodKey.BuriedDuct
-        MVInstallations.Add(key, New InstallationMethod("In a buried duct", InstallationMethod.EnumInstallationMethodCategory.BuriedInTheGround, key))
+        key = InstallationMethod.EnumMVInstallationMethodKey.MultiCoreGroundDuct
+        MVInstallations.Add(key, New InstallationMethod("In a buried duct", InstallationMethod.EnumInstallationMethodCategory.InGround, key))
 
 
         ' Entries from here on take their category from myCat, so this reassignment must come
         ' before them. The buried entries above pass their category directly.
-        myCat = InstallationMethod.EnumInstallationMethodCategory.InAir
-        key = InstallationMethod.EnumMVInstallationMethodKey.InAir_Trefoil
+        myCat = InstallationMethod.EnumInstallationMethodCategory.OnTrayLaderOrInFreeAir
+        key = InstallationMethod.EnumMVInstallationMethodKey.SingleAirTrefoil
         MVInstallations.Add(key, New InstallationMethod("In Air - Trefoil", myCat, key))
 
-        key = InstallationMethod.EnumMVInstallationMethodKey.InAir_Flat_Touching
+        key = InstallationMethod.EnumMVInstallationMethodKey.SingleAirFlatTouching
         MVInstallations.Add(key, New InstallationMethod("In Air - Flat touching", myCat, key))
 
-        key = InstallationMethod.EnumMVInstallationMethodKey.InAir_Flat_Spaced
+        key = InstallationMethod.EnumMVInstallationMethodKey.SingleAirFlatSpaced
         MVInstallations.Add(key, New InstallationMethod("In Air - Flat spaced", myCat, key))
 
-        key = InstallationMethod.EnumMVInstallationMethodKey.InAir
+        key = InstallationMethod.EnumMVInstallationMethodKey.MultiCoreAir
         MVInstallations.Add(key, New InstallationMethod("In air", myCat, key))
 
     End Sub
@@ -121,7 +121,7 @@ Public Module mv_cables
         ' must stay unique across all Add_MV_CABLE_ methods.
         MVCables.Add(myCable.Code, myCable)
 
-        myCable.Insulation = EnumCableInsulation.XLPE
+        myCable.Insulation = EnumCableInsulation.XLPE90
         ' This is the only Screened cable in this module. The others use None or Armour.
         myCable.SheathType = EnumSheathType.Screened
         myCable.ConductorMaterial = EnumConductorMaterial.Copper
@@ -138,27 +138,27 @@ Public Module mv_cables
         ' The only link between these rows and myCable is the constructor argument. The
         ' CableInstallation variable is overwritten by the next block, so each block must add all
         ' its rows before the next New.
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectlyInTheGround_Trefoil))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundTrefoil))
         ' This is the only size listed for this cable, so a lookup against it for any other size
         ' finds no row here.
         CableInstallation.CableValues.Add(New Cable.CableValue(630, 850, 0.0000283, 0.0000404, 0.0003236))
 
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectlyInTheGround_Flat))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundFlatSpaced))
         CableInstallation.CableValues.Add(New Cable.CableValue(630, 850, 0.0000283, 0.0000404, 0.0003236))
 
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleWayDucts_Trefoil))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundDuctsTrefoil))
         CableInstallation.CableValues.Add(New Cable.CableValue(630, 778, 0.0000283, 0.0000404, 0.0003236))
 
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleWayDucts_Flat))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundDuctsFlatTouching))
         CableInstallation.CableValues.Add(New Cable.CableValue(630, 778, 0.0000283, 0.0000404, 0.0003236))
 
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir_Trefoil))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleAirTrefoil))
         CableInstallation.CableValues.Add(New Cable.CableValue(630, 1108, 0.0000283, 0.0000404, 0.0003236))
 
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir_Flat_Touching))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleAirFlatTouching))
         CableInstallation.CableValues.Add(New Cable.CableValue(630, 1108, 0.0000283, 0.0000404, 0.0003236))
 
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir_Flat_Spaced))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleAirFlatSpaced))
         CableInstallation.CableValues.Add(New Cable.CableValue(630, 1108, 0.0000283, 0.0000404, 0.0003236))
 
 
@@ -179,7 +179,7 @@ Public Module mv_cables
         myCable.Code = "XLPE-MV/S/Cu"
         MVCables.Add(myCable.Code, myCable)
 
-        myCable.Insulation = EnumCableInsulation.XLPE
+        myCable.Insulation = EnumCableInsulation.XLPE90
         ' Non-armoured cables here use None, and only the two armoured three-core cables use
         ' Armour.
         myCable.SheathType = EnumSheathType.None
@@ -192,7 +192,7 @@ Public Module mv_cables
         myCable.K_factorMoreThan300mm2 = 143
 
         'Table B2 Buried directly in the ground, trefoil
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectlyInTheGround_Trefoil))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundTrefoil))
         ' Arguments in order: conductor size, rating, then three impedance figures. Every table in
         ' this file except the 630-only cable lists the same twelve sizes, 16 to 400, in ascending
         ' order. The third and fourth values depend only on size and conductor material and repeat
@@ -213,7 +213,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 590, 0.000047, 0.00006500000000000001, 0.000153))
 
         'Table B2 Buried directly in the ground, flat spaced
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectlyInTheGround_Flat))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundFlatSpaced))
         ' Flat rows use the flat series for the fifth value. At 25 this is 0.000246 against
         ' 0.000153 for trefoil, while the third and fourth values stay unchanged and the rating
         ' moves only from 140 to 144.
@@ -231,7 +231,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 572, 0.000047, 0.00006500000000000001, 0.00017199999999999998))
 
         'Table B2 Buried in single-way ducts, trefoil
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleWayDucts_Trefoil))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundDuctsTrefoil))
         ' Ducted ratings sit below the direct-buried ones for every size, with identical impedance
         ' values. For example, at 95 the rating is 271 against 285.
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 103, 0.00115, 0.00147, 0))
@@ -248,7 +248,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 564, 0.000047, 0.00006500000000000001, 0.000153))
 
         'Table B2 Buried in single-way ducts, flat touching
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleWayDucts_Flat))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundDuctsFlatTouching))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 104, 0.00115, 0.00147, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 133, 0.000727, 0.0009270000000000001, 0.000246))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 159, 0.000524, 0.0006680000000000001, 0.000231))
@@ -264,7 +264,7 @@ Public Module mv_cables
 
 
         'Table B2 In air, trefoil
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir_Trefoil))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleAirTrefoil))
         ' In-air ratings exceed the buried ones, and the gap widens with size. At 16 the rating is
         ' 125 against 109, a gap of 16. At 400 it is 845 against 590, a gap of 255.
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 125, 0.00115, 0.00147, 0))
@@ -281,7 +281,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 845, 0.000047, 0.00006500000000000001, 0.000153))
 
         'Table B2 In air, flat touching
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir_Flat_Touching))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleAirFlatTouching))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 128, 0.00115, 0.00147, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 167, 0.000727, 0.0009270000000000001, 0.000246))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 203, 0.000524, 0.0006680000000000001, 0.000231))
@@ -296,7 +296,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 847, 0.000047, 0.00006500000000000001, 0.00017199999999999998))
 
         'Table B2 In air, flat spaced
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir_Flat_Spaced))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleAirFlatSpaced))
         ' Flat spaced in air gives the highest single-core copper ratings. At 300 it is 846,
         ' against 735 for trefoil and 739 for flat touching. It uses the flat series for the fifth
         ' value.
@@ -330,7 +330,7 @@ Public Module mv_cables
         myCable.Code = "XLPE-MV/S/Al"
         MVCables.Add(myCable.Code, myCable)
 
-        myCable.Insulation = EnumCableInsulation.XLPE
+        myCable.Insulation = EnumCableInsulation.XLPE90
         myCable.SheathType = EnumSheathType.None
         myCable.ConductorMaterial = EnumConductorMaterial.Aluminium
         myCable.Description = "Aluminium  - Non-armour - Single-core cables with XLPE insulation - Rated voltage 3.6/6 kV to 18/30 kV"
@@ -341,7 +341,7 @@ Public Module mv_cables
         myCable.K_factorMoreThan300mm2 = 94
 
         'Table B3 Buried directly in the ground, trefoil
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectlyInTheGround_Trefoil))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundTrefoil))
         ' Aluminium rows pass 0 as the fifth value for every size from 16 to 50, not only 16. The
         ' non-zero series starts at 70 with 0.000141 for trefoil and 0.000226 for flat, so code
         ' reading that column will meet zeros on four aluminium rows.
@@ -359,7 +359,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 470, 0.0000778, 0.000103, 0.000111))
 
         'Table B3 Buried directly in the ground, flat spacing
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectlyInTheGround_Flat))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundFlatSpaced))
         ' The flat series applies from 70 upward. Below that, the fifth value is 0, as in the
         ' trefoil block.
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 88, 0.0019089999999999999, 0.0024402, 0))
@@ -377,7 +377,7 @@ Public Module mv_cables
 
 
         'Table B3 Buried in single-way ducts, trefoil
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleWayDucts_Trefoil))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundDuctsTrefoil))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 80, 0.0019089999999999999, 0.0024402, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 102, 0.00120682, 0.00153882, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 122, 0.000868, 0.001113, 0))
@@ -392,7 +392,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 451, 0.0000778, 0.000103, 0.000111))
 
         'Table B3 Buried in single-way ducts, flat touching
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleWayDucts_Flat))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleCoreGroundDuctsFlatTouching))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 81, 0.0019089999999999999, 0.0024402, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 103, 0.00120682, 0.00153882, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 123, 0.000868, 0.001113, 0))
@@ -408,7 +408,7 @@ Public Module mv_cables
 
 
         'Table B3 In air, trefoil
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir_Trefoil))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleAirTrefoil))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 97, 0.0019089999999999999, 0.0024402, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 127, 0.00120682, 0.00153882, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 154, 0.000868, 0.001113, 0))
@@ -424,7 +424,7 @@ Public Module mv_cables
 
 
         'Table B3 In air, flat touching
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir_Flat_Touching))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleAirFlatTouching))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 99, 0.0019089999999999999, 0.0024402, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 130, 0.00120682, 0.00153882, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 157, 0.000868, 0.001113, 0))
@@ -440,7 +440,7 @@ Public Module mv_cables
 
 
         'Table B3 In air, flat spaced
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir_Flat_Spaced))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.SingleAirFlatSpaced))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 116, 0.0019089999999999999, 0.0024402, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 153, 0.00120682, 0.00153882, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 185, 0.000868, 0.001113, 0))
@@ -458,7 +458,7 @@ Public Module mv_cables
 
     ''' <summary>
     ''' Adds two three-core copper cables, non-armoured first and then armoured. Each has the three
-    ''' arrangement-free installations. Both pass EnumInstallationPhase.Single, as the single-core
+    ''' arrangement-free installations. Both pass EnumInstallationPhase.SinglePhase, as the single-core
     ''' cables do.
     ''' </summary>
     Public Sub Add_MV_CABLE_B6(ByVal Category As CableCategory)
@@ -471,7 +471,7 @@ Public Module mv_cables
         myCable.Code = "XLPE-MV-NA/M/Cu"
         MVCables.Add(myCable.Code, myCable)
 
-        myCable.Insulation = EnumCableInsulation.XLPE
+        myCable.Insulation = EnumCableInsulation.XLPE90
         myCable.SheathType = EnumSheathType.None
         myCable.ConductorMaterial = EnumConductorMaterial.Copper
         myCable.Description = "Copper - Non-armour - Three-core cables with XLPE insulation - Rated voltage 3.6/6 kV to 18/30 kV"
@@ -482,7 +482,7 @@ Public Module mv_cables
         myCable.K_factorMoreThan300mm2 = 143
 
         'Table B6 Buried direct in ground
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectInGround))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreGroundDirect))
         ' Three-core tables use only the trefoil series for the fifth value, for example 0.000153
         ' at 25. The flat series never appears in B6 or B7.
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 101, 0.00115, 0.00147, 0))
@@ -499,7 +499,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 553, 0.000047, 0.00006500000000000001, 0.000153))
 
         'Table B6 In a buried duct
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDuct))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreGroundDuct))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 87, 0.00115, 0.00147, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 112, 0.000727, 0.0009270000000000001, 0.000153))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 133, 0.000524, 0.0006680000000000001, 0.00014399999999999998))
@@ -515,7 +515,7 @@ Public Module mv_cables
 
 
         'Table B6 In air
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreAir))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 109, 0.00115, 0.00147, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 142, 0.000727, 0.0009270000000000001, 0.000153))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 170, 0.000524, 0.0006680000000000001, 0.00014399999999999998))
@@ -540,7 +540,7 @@ Public Module mv_cables
         myCable.Code = "XLPE-MV-A/M/Cu"
         MVCables.Add(myCable.Code, myCable)
 
-        myCable.Insulation = EnumCableInsulation.XLPE
+        myCable.Insulation = EnumCableInsulation.XLPE90
         ' SheathType is the only property besides Code and the descriptions that separates this
         ' cable from the non-armoured one above. Insulation, material and K fields are identical.
         myCable.SheathType = EnumSheathType.Armour
@@ -553,7 +553,7 @@ Public Module mv_cables
         myCable.K_factorMoreThan300mm2 = 143
 
         'Table B6 Buried direct in ground
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectInGround))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreGroundDirect))
         ' Armoured rows repeat the non-armoured impedance values exactly, and only the rating
         ' differs, by a few units. For example, buried directly at 300 the rating is 482 against
         ' 489.
@@ -571,7 +571,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 541, 0.000047, 0.00006500000000000001, 0.000153))
 
         'Table B6 In a buried duct
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDuct))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreGroundDuct))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 88, 0.00115, 0.00147, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 112, 0.000727, 0.0009270000000000001, 0.000153))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 134, 0.000524, 0.0006680000000000001, 0.00014399999999999998))
@@ -587,7 +587,7 @@ Public Module mv_cables
 
 
         'Table B6 In air
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreAir))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 110, 0.00115, 0.00147, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 143, 0.000727, 0.0009270000000000001, 0.000153))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 172, 0.000524, 0.0006680000000000001, 0.00014399999999999998))
@@ -617,7 +617,7 @@ Public Module mv_cables
         myCable.Code = "XLPE-MV-NA/M/Al"
         MVCables.Add(myCable.Code, myCable)
 
-        myCable.Insulation = EnumCableInsulation.XLPE
+        myCable.Insulation = EnumCableInsulation.XLPE90
         myCable.SheathType = EnumSheathType.None
         myCable.ConductorMaterial = EnumConductorMaterial.Aluminium
         myCable.Description = "Aluminium  - Non-armour - Three-core cables with XLPE insulation - Rated voltage 3.6/6 kV to 18/30 kV"
@@ -628,7 +628,7 @@ Public Module mv_cables
         myCable.K_factorMoreThan300mm2 = 94
 
         'Table B7 Buried direct in ground
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectInGround))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreGroundDirect))
         ' As in B3, the fifth value is 0 for 16 to 50. From 70 upward only the trefoil series is
         ' used.
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 78, 0.0019089999999999999, 0.0024402, 0))
@@ -645,7 +645,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 438, 0.0000778, 0.000103, 0.000111))
 
         'Table B7 In a buried duct
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDuct))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreGroundDuct))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 67, 0.0019089999999999999, 0.0024402, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 87, 0.00120682, 0.00153882, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 103, 0.000868, 0.001113, 0))
@@ -661,7 +661,7 @@ Public Module mv_cables
 
 
         'Table B7 In air
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreAir))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 84, 0.0019089999999999999, 0.0024402, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 110, 0.00120682, 0.00153882, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 132, 0.000868, 0.001113, 0))
@@ -683,7 +683,7 @@ Public Module mv_cables
         myCable.Code = "XLPE-MV-A/M/Al"
         MVCables.Add(myCable.Code, myCable)
 
-        myCable.Insulation = EnumCableInsulation.XLPE
+        myCable.Insulation = EnumCableInsulation.XLPE90
         myCable.SheathType = EnumSheathType.Armour
         myCable.ConductorMaterial = EnumConductorMaterial.Aluminium
         myCable.Description = "Aluminium  - Armoured - Three-core cables with XLPE insulation - Rated voltage 3.6/6 kV to 18/30 kV"
@@ -694,7 +694,7 @@ Public Module mv_cables
         myCable.K_factorMoreThan300mm2 = 94
 
         'Table B7 Buried direct in ground
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDirectInGround))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreGroundDirect))
         ' The armoured ratings track the non-armoured ones closely. For example, in air at 400 the
         ' rating is 545 against 552, with identical impedance values.
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 78, 0.0019089999999999999, 0.0024402, 0))
@@ -711,7 +711,7 @@ Public Module mv_cables
         CableInstallation.CableValues.Add(New Cable.CableValue(400, 432, 0.0000778, 0.000103, 0.000111))
 
         'Table B7 In a buried duct
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.BuriedDuct))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreGroundDuct))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 68, 0.0019089999999999999, 0.0024402, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 87, 0.00120682, 0.00153882, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 104, 0.000868, 0.001113, 0))
@@ -727,7 +727,7 @@ Public Module mv_cables
 
 
         'Table B7 In air
-        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.Single, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.InAir))
+        CableInstallation = New Cable.CableInstallation(Cable.CableInstallation.EnumInstallationPhase.SinglePhase, myCable, MVInstallations(InstallationMethod.EnumMVInstallationMethodKey.MultiCoreAir))
         CableInstallation.CableValues.Add(New Cable.CableValue(16, 85, 0.0019089999999999999, 0.0024402, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(25, 111, 0.00120682, 0.00153882, 0))
         CableInstallation.CableValues.Add(New Cable.CableValue(35, 133, 0.000868, 0.001113, 0))

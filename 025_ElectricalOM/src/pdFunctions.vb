@@ -861,7 +861,7 @@ Module pdFunctions
         Manufact = DownStream._DeviceInSCTmp.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name
         ' Generic devices other than _LV_MCCB give no energy verdict. The flag is collected from
         ' both sides and acted on once the upstream side has been read.
-        If DownStream._DeviceInSCTmp.IsGeneric And CType(DownStream._DeviceInSCTmp, DeviceIn).DeviceFamelyType <> DeviceType.EnumDeviceInType._LV_MCCB Then
+        If DownStream._DeviceInSCTmp.IsGeneric And CType(DownStream._DeviceInSCTmp, DeviceIn).DeviceFamelyType <> DeviceType.EnumDeviceInType.Fuse Then
             BlockCauseForNoResultsByGeneric = True
         End If
         Dim TestPrearcByCurrentdb
@@ -880,14 +880,14 @@ Module pdFunctions
             Dim UpStreamDb As db = CType(upStream, db)
             If UpStreamDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType._RCD Then Return Nothing
             Manufact1 = UpStreamDeviceIn.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name
-            If UpStreamDeviceIn.IsGeneric And UpStreamDeviceIn.DeviceFamelyType <> DeviceType.EnumDeviceInType._LV_MCCB Then
+            If UpStreamDeviceIn.IsGeneric And UpStreamDeviceIn.DeviceFamelyType <> DeviceType.EnumDeviceInType.Fuse Then
                 BlockCauseForNoResultsByGeneric = True
             End If
         ElseIf upStream.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply Then
             Dim supp As supply = CType(upStream, supply)
             If supp.UseEACProtection Then
                 If supp.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType._RCD Then Return Nothing
-                If supp.EACProtectionDeviceIn.DeviceFamelyType <> DeviceType.EnumDeviceInType._LV_MCCB AndAlso supp.EACProtectionDeviceIn.IsGeneric Then
+                If supp.EACProtectionDeviceIn.DeviceFamelyType <> DeviceType.EnumDeviceInType.Fuse AndAlso supp.EACProtectionDeviceIn.IsGeneric Then
                     BlockCauseForNoResultsByGeneric = True
                 End If
             End If
@@ -912,14 +912,14 @@ Module pdFunctions
                 ' An upstream _LV_MCCB is read with preArc True, and the texts below call this
                 ' pre-arcing energy. Other upstream types are compared only in between-breakers
                 ' mode, against a non-_LV_MCCB downstream device.
-                If UpSupply1.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType._LV_MCCB Then
+                If UpSupply1.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
 
                     blnLetThroughAccepted = True
 
                     ' Dividing by 1000 gives the x 10³ A²s unit used in every text, so 2,345,000
                     ' A²s becomes 2345.
                     i2t_up = myRound(getLetThrough(UpSupply1.EACProtectionDeviceIn, maxIscAtDevice, volts_step, 0.1, UpSupply1.ParallelProtection, blnLetThroughAccepted, False, {UpSupply1.BackUpTimeAmperesCurve, UpSupply1.EACdeviceSettings, UpSupply1}) / 1000, 2)
-                ElseIf doBetweenBreakers AndAlso DownStream._DeviceInSCTmp.DeviceFamelyType <> DeviceType.EnumDeviceInType._LV_MCCB Then
+                ElseIf doBetweenBreakers AndAlso DownStream._DeviceInSCTmp.DeviceFamelyType <> DeviceType.EnumDeviceInType.Fuse Then
                     i2t_up = myRound(getLetThrough(UpSupply1.EACProtectionDeviceIn, maxIscAtDevice, volts_step, 0.1, UpSupply1.ParallelProtection, False, False, {UpSupply1.BackUpTimeAmperesCurve, UpSupply1.EACdeviceSettings, UpSupply1}) / 1000, 2)
                 Else
                     Return Nothing
@@ -936,7 +936,7 @@ Module pdFunctions
             If MultiplierForInn <> 1 Then
                 maxIscAtDeviceUp = maxIscAtDeviceUp / MultiplierForInn
             End If
-            If UpStreamDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType._LV_MCCB And Not TestPrearcByCurrentdb Then
+            If UpStreamDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse And Not TestPrearcByCurrentdb Then
                 blnLetThroughAccepted = True
                 If UpStreamDeviceInTcc IsNot Nothing AndAlso UpStreamDB.ActiveSupply IsNot Nothing Then
                     i2t_up = myRound(getLetThrough(UpStreamDeviceIn, maxIscAtDeviceUp, volts_step, 0.1, CType(UpStreamDB, element)._ParallelProtection, blnLetThroughAccepted, False, {UpStreamDeviceInTcc, UpStreamDeviceInSettings, UpStreamDB.ActiveSupply}) / 1000, 2)
@@ -948,8 +948,8 @@ Module pdFunctions
             Else
                 ' True whenever either side is _LV_MCCB, or in between-breakers mode when neither
                 ' side is.
-                If doBetweenBreakers AndAlso DownStream._DeviceInSCTmp.DeviceFamelyType <> DeviceType.EnumDeviceInType._LV_MCCB AndAlso UpStreamDeviceIn.DeviceFamelyType <> DeviceType.EnumDeviceInType._LV_MCCB _
-                    OrElse (DownStream._DeviceInSCTmp.DeviceFamelyType = DeviceType.EnumDeviceInType._LV_MCCB OrElse UpStreamDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType._LV_MCCB) Then
+                If doBetweenBreakers AndAlso DownStream._DeviceInSCTmp.DeviceFamelyType <> DeviceType.EnumDeviceInType.Fuse AndAlso UpStreamDeviceIn.DeviceFamelyType <> DeviceType.EnumDeviceInType.Fuse _
+                    OrElse (DownStream._DeviceInSCTmp.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse OrElse UpStreamDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse) Then
                     If getExistLetThrough(UpStreamDeviceIn) AndAlso UpStreamDeviceInTcc IsNot Nothing AndAlso UpStreamDB.ActiveSupply IsNot Nothing Then
                         i2t_up = myRound(getLetThrough(UpStreamDeviceIn, maxIscAtDeviceUp, volts_step, 0.1, CType(UpStreamDB, element)._ParallelProtection, False, False, {UpStreamDeviceInTcc, UpStreamDeviceInSettings, UpStreamDB.ActiveSupply}) / 1000, 2)
                     Else
@@ -962,7 +962,7 @@ Module pdFunctions
 
         ' A downstream _LV_MCCB sets blnTimeAtPhaseFaultAccepted, which lets equal energies count
         ' as a failure below.
-        If DownStream._DeviceInSCTmp.DeviceFamelyType = DeviceType.EnumDeviceInType._LV_MCCB And Not TestPrearcByCurrentSupply Then
+        If DownStream._DeviceInSCTmp.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse And Not TestPrearcByCurrentSupply Then
             blnTimeAtPhaseFaultAccepted = True
             ' Voltage step 1 is used because maxIscAtDevice is already the current at the
             ' downstream device.
@@ -1098,7 +1098,7 @@ FillRetList:
     ''' least needed for interpolation.
     ''' </summary>
     Friend Function getExistLetThrough(Device As DeviceIn) As Boolean
-        If Device.DeviceFamelyType = DeviceType.EnumDeviceInType._LV_MCCB Then
+        If Device.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
             Return True
         Else
             If Device.LetThroughPoints.Count > 1 Then
@@ -1147,7 +1147,7 @@ FillRetList:
             ' is used. preArc takes the smaller of its two values, otherwise the larger, scaled by
             ' volts_step squared. With no points the loop does nothing and the general path below
             ' runs.
-            If device.DeviceFamelyType = DeviceType.EnumDeviceInType._LV_MCCB Then
+            If device.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                 For Each itm As CurvePoint In device.LetThroughPoints
                     If preArc Then
                         Return Math.Min(itm.x, itm.y) * MultipPP * volts_step * volts_step ' in A2s
@@ -1175,7 +1175,7 @@ FillRetList:
                 Dim l2 As Double
                 ' When the current is below both ends of the table, the result is the lower of the
                 ' time-based energy and the smaller end value.
-                If device.DeviceFamelyType <> DeviceType.EnumDeviceInType._LV_MCCB AndAlso ll > 1 AndAlso refIsc < device.LetThroughPoints(0).x AndAlso refIsc < device.LetThroughPoints(ll - 1).x Then
+                If device.DeviceFamelyType <> DeviceType.EnumDeviceInType.Fuse AndAlso ll > 1 AndAlso refIsc < device.LetThroughPoints(0).x AndAlso refIsc < device.LetThroughPoints(ll - 1).x Then
                     'calculates from time only
                     If calcTimeAtPhaseFaultNeeded IsNot Nothing Then
                         timeAtPhaseFault = getTimeAtFaultByCurve(device, Isc, volts_step, DirectCast(calcTimeAtPhaseFaultNeeded(0), TimeAmparesCurve), DirectCast(calcTimeAtPhaseFaultNeeded(1), List(Of DeviceIn.DeviceSettingContainer)), False, True, calcTimeAtPhaseFaultNeeded(2).GetHVtoLVVoltageMultipier, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.breackingCapacity,

@@ -54,7 +54,7 @@ Partial Public Class reportview
     ''' </summary>
     Private Shared Function ParseReportsOrder(text As String) As List(Of Integer)
         Dim order As New List(Of Integer)
-        Dim parts As String() = text.Split(","c, StringSplitOptions.None)
+        Dim parts As String() = text.Split({","c}, StringSplitOptions.None)
         For Each part As String In parts
             Dim value As Integer
             If Integer.TryParse(part.Trim(), NumberStyles.Integer, CultureInfo.InvariantCulture, value) Then

@@ -371,7 +371,7 @@ Module valvanix_schedules_functions
             If TypeOf r Is db Then
                 ' A single-phase load is placed on a line by its Color: Sienna for L1, Black for
                 ' L2 and Gray for L3. A three-phase load counts on every line.
-                If r.type = TypeEnum.ThreePhases OrElse (r.type = TypeEnum.SinglePhase AndAlso r.Color = Color.Sienna) Then
+                If r.type = TypeEnum.ThreePhase OrElse (r.type = TypeEnum.SinglePhase AndAlso r.Color = Color.Sienna) Then
                     Return r.getTotalkWatts_Connected_L1(1)
                 Else
                     Return 0
@@ -382,7 +382,7 @@ Module valvanix_schedules_functions
                 End If
                 If r.type = TypeEnum.SinglePhase AndAlso r.Color = Color.Sienna Then
                     Return (r.getWattsConnected() / 1000)
-                ElseIf r.type = TypeEnum.ThreePhases Then
+                ElseIf r.type = TypeEnum.ThreePhase Then
                     ' A three-phase load is shared equally, in kW: 9000 W gives 9000 / 3 / 1000 =
                     ' 3.
                     Return ((r.getWattsConnected() / 3) / 1000)
@@ -392,7 +392,7 @@ Module valvanix_schedules_functions
             End If
         ElseIf cell_code.StartsWith("&c_load2") Then
             If TypeOf r Is db Then
-                If r.type = TypeEnum.ThreePhases OrElse (r.type = TypeEnum.SinglePhase AndAlso r.Color = Color.Black) Then
+                If r.type = TypeEnum.ThreePhase OrElse (r.type = TypeEnum.SinglePhase AndAlso r.Color = Color.Black) Then
                     Return r.getTotalkWatts_Connected_L2(1)
                 Else
                     Return 0
@@ -406,7 +406,7 @@ Module valvanix_schedules_functions
                 End If
                 If r.type = TypeEnum.SinglePhase AndAlso r.Color = Color.Black Then
                     Return (r.getWattsConnected() / 1000)
-                ElseIf r.type = TypeEnum.ThreePhases Then
+                ElseIf r.type = TypeEnum.ThreePhase Then
                     Return ((r.getWattsConnected() / 3) / 1000)
                 Else
                     Return 0
@@ -414,7 +414,7 @@ Module valvanix_schedules_functions
             End If
         ElseIf cell_code.StartsWith("&c_load3") Then
             If TypeOf r Is db Then
-                If r.type = TypeEnum.ThreePhases OrElse (r.type = TypeEnum.SinglePhase AndAlso r.Color = Color.Gray) Then
+                If r.type = TypeEnum.ThreePhase OrElse (r.type = TypeEnum.SinglePhase AndAlso r.Color = Color.Gray) Then
                     Return r.getTotalkWatts_Connected_L3(1)
                 Else
                     Return 0
@@ -427,7 +427,7 @@ Module valvanix_schedules_functions
                 End If
                 If r.type = TypeEnum.SinglePhase AndAlso r.Color = Color.Gray Then
                     Return (r.getWattsConnected() / 1000)
-                ElseIf r.type = TypeEnum.ThreePhases Then
+                ElseIf r.type = TypeEnum.ThreePhase Then
                     Return ((r.getWattsConnected() / 3) / 1000)
                 Else
                     Return 0
@@ -791,7 +791,7 @@ Module valvanix_schedules_functions
             ' A three-phase circuit fills three rows, and the row marked RWB.Three is the last of
             ' them, so its cell is merged with the two rows above. SLNO, CIRNO, the incomer rating
             ' and the R, Y and B watts keep one value per row.
-            If r._element.type = TypeEnum.ThreePhases AndAlso r._Phase = valvanix_row.RWB.Three Then
+            If r._element.type = TypeEnum.ThreePhase AndAlso r._Phase = valvanix_row.RWB.Three Then
                 If column_code <> "&c_RatingIncomer" AndAlso column_code <> "&c_SLNO" AndAlso column_code <> "&c_CIRNO" AndAlso column_code <> "&c_R_" AndAlso column_code <> "&c_Y_" AndAlso column_code <> "&c_B_" Then
                     doMerge = True
                 End If

@@ -293,7 +293,7 @@ namespace DevExpress.XtraBars.Navigation
         public Image Image { get; set; }
         internal event EventHandler CaptionChanged;
     }
-    public class TabNavigationPage : NavigationPageBase { }
+    public partial class TabNavigationPage : NavigationPageBase { }
     public class NavigationPage : NavigationPageBase { }
 
     public class NavigationPageCollection : Collection<NavigationPageBase>
@@ -601,14 +601,14 @@ namespace DevExpress.XtraWizard
             Controls.Add(body); Controls.Add(buttons); Controls.Add(title);
             back.Click += (s, e) => Go(-1);
             next.Click += (s, e) => Go(+1);
-            finish.Click += (s, e) => { var a = new WizardCommandButtonClickEventArgs(selected); FinishClick?.Invoke(this, a); if (!a.Handled) FindForm()?.Close(); };
-            cancel.Click += (s, e) => { var a = new WizardCommandButtonClickEventArgs(selected); CancelClick?.Invoke(this, a); if (!a.Handled) FindForm()?.Close(); };
+            finish.Click += (s, e) => { var a = new CancelEventArgs(); FinishClick?.Invoke(this, a); if (!a.Cancel) FindForm()?.Close(); };
+            cancel.Click += (s, e) => { var a = new CancelEventArgs(); CancelClick?.Invoke(this, a); if (!a.Cancel) FindForm()?.Close(); };
         }
         public WizardPageCollection Pages { get; }
         public event WizardCommandButtonClickEventHandler NextClick;
         public event WizardCommandButtonClickEventHandler PrevClick;
-        public event WizardCommandButtonClickEventHandler FinishClick;
-        public event WizardCommandButtonClickEventHandler CancelClick;
+        public event CancelEventHandler FinishClick;
+        public event CancelEventHandler CancelClick;
         public event WizardPageChangingEventHandler SelectedPageChanging;
         public event WizardPageChangedEventHandler SelectedPageChanged;
         public string NextText { get => next.Text; set => next.Text = value; }

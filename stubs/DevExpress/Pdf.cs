@@ -378,7 +378,7 @@ namespace DevExpress.XtraRichEdit
     }
 
     /// <summary>A rich text editor on RichTextBox; loads rtf, txt and docx (its paragraphs) and exports its text to PDF.</summary>
-    public class RichEditControl : UserControl, ISupportInitialize
+    public partial class RichEditControl : UserControl, ISupportInitialize
     {
         public void BeginInit() { }
         public void EndInit() { }

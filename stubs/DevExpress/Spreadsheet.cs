@@ -157,18 +157,20 @@ namespace DevExpress.Spreadsheet
     /// <summary>Formatting of a cell or range (font, alignment, borders, fill).</summary>
     public class Formatting
     {
-        internal Formatting(Func<IEnumerable<IXLStyle>> styles)
-        {
-            Font = new SpreadsheetFont(styles); Alignment = new Alignment(styles); Borders = new Borders(styles); Fill = new Fill(styles);
-        }
-        public SpreadsheetFont Font { get; }
-        public Alignment Alignment { get; }
-        public Borders Borders { get; }
-        public Fill Fill { get; }
+        readonly Func<IEnumerable<IXLStyle>> styles;
+        SpreadsheetFont font; Alignment alignment; Borders borders; Fill fill;
+        internal Formatting(Func<IEnumerable<IXLStyle>> styles) { this.styles = styles; }
+        /// <summary>For a range, which is its own formatting (as in the real API, where CellRange is a Formatting).</summary>
+        internal Formatting() { }
+        internal virtual IEnumerable<IXLStyle> FormattingStyles() => styles();
+        public SpreadsheetFont Font => font ?? (font = new SpreadsheetFont(FormattingStyles));
+        public Alignment Alignment => alignment ?? (alignment = new Alignment(FormattingStyles));
+        public Borders Borders => borders ?? (borders = new Borders(FormattingStyles));
+        public Fill Fill => fill ?? (fill = new Fill(FormattingStyles));
     }
 
     /// <summary>A rectangle of cells (0-based indexes).</summary>
-    public class CellRange : IEnumerable<Cell>
+    public class CellRange : Formatting, IEnumerable<Cell>
     {
         internal readonly Worksheet Sheet;
         internal IXLRange R => Sheet.X.Range(TopRowIndex + 1, LeftColumnIndex + 1, BottomRowIndex + 1, RightColumnIndex + 1);
@@ -182,13 +184,9 @@ namespace DevExpress.Spreadsheet
         public int ColumnCount => RightColumnIndex - LeftColumnIndex + 1;
         public Worksheet Worksheet => Sheet;
         IEnumerable<IXLStyle> Styles() { var r = R; foreach (var c in r.Cells(false)) yield return c.Style; }
-        Formatting fmt;
-        Formatting Fmt => fmt ?? (fmt = new Formatting(() => Styles()));
-        public SpreadsheetFont Font => Fmt.Font;
-        public Alignment Alignment => Fmt.Alignment;
-        public Borders Borders => Fmt.Borders;
-        public Fill Fill => Fmt.Fill;
-        public Color FillColor { get => Fmt.Fill.BackgroundColor; set => Fmt.Fill.BackgroundColor = value; }
+        internal override IEnumerable<IXLStyle> FormattingStyles() => Styles();
+        Formatting Fmt => this;
+        public Color FillColor { get => Fill.BackgroundColor; set => Fill.BackgroundColor = value; }
         public virtual CellValue Value
         {
             get => new CellValue(Sheet.X.Cell(TopRowIndex + 1, LeftColumnIndex + 1).Value);

@@ -23,12 +23,50 @@ namespace Microsoft.Web.WebView2.Core
         {
             return Task.FromResult(new CoreWebView2Environment { UserDataFolder = userDataFolder });
         }
+
+        public CoreWebView2WebResourceResponse CreateWebResourceResponse(System.IO.Stream content, int statusCode, string reasonPhrase, string headers)
+        {
+            return new CoreWebView2WebResourceResponse { Content = content, StatusCode = statusCode, ReasonPhrase = reasonPhrase, Headers = headers };
+        }
+    }
+
+    public enum CoreWebView2WebResourceContext { All, Document }
+
+    public class CoreWebView2WebResourceRequest
+    {
+        public string Uri { get; set; }
+        public string Method { get; set; } = "GET";
+    }
+
+    public class CoreWebView2WebResourceResponse
+    {
+        public System.IO.Stream Content { get; set; }
+        public int StatusCode { get; set; }
+        public string ReasonPhrase { get; set; }
+        public string Headers { get; set; }
+    }
+
+    public class CoreWebView2WebResourceRequestedEventArgs : EventArgs
+    {
+        public CoreWebView2WebResourceRequestedEventArgs(CoreWebView2WebResourceRequest request) { Request = request; }
+        public CoreWebView2WebResourceRequest Request { get; }
+        public CoreWebView2WebResourceResponse Response { get; set; }
+    }
+
+    public class CoreWebView2NewWindowRequestedEventArgs : EventArgs
+    {
+        public CoreWebView2NewWindowRequestedEventArgs(string uri) { Uri = uri; }
+        public string Uri { get; }
+        public bool Handled { get; set; }
     }
 
     public class CoreWebView2Settings
     {
         public bool AreDefaultContextMenusEnabled { get; set; } = true;
         public bool IsScriptEnabled { get; set; } = true;
+        public bool AreDevToolsEnabled { get; set; } = true;
+        public bool AreBrowserAcceleratorKeysEnabled { get; set; } = true;
+        public bool IsStatusBarEnabled { get; set; } = true;
     }
 
     public class CoreWebView2
@@ -38,6 +76,55 @@ namespace Microsoft.Web.WebView2.Core
         public CoreWebView2Settings Settings { get; } = new CoreWebView2Settings();
         public CoreWebView2Environment Environment { get; internal set; }
         public void NavigateToString(string htmlContent) { _owner.NavigateToString(htmlContent); }
+
+        // Navigation: an address is shown only when a WebResourceRequested handler answers it for a
+        // filter that was added (nothing is fetched from the network); history gives back/forward.
+        readonly List<string> _filters = new List<string>();
+        readonly List<string> _history = new List<string>();
+        int _current = -1;
+        public event EventHandler<CoreWebView2WebResourceRequestedEventArgs> WebResourceRequested;
+        public event EventHandler<CoreWebView2NewWindowRequestedEventArgs> NewWindowRequested;
+        public event EventHandler<object> HistoryChanged;
+        public string Source => _current >= 0 ? _history[_current] : "about:blank";
+        public bool CanGoBack => _current > 0;
+        public bool CanGoForward => _current >= 0 && _current < _history.Count - 1;
+        public void AddWebResourceRequestedFilter(string uri, CoreWebView2WebResourceContext context) { _filters.Add(uri); }
+        public void Navigate(string uri)
+        {
+            if (_current < _history.Count - 1) _history.RemoveRange(_current + 1, _history.Count - _current - 1);
+            _history.Add(uri);
+            _current = _history.Count - 1;
+            Show(uri);
+            HistoryChanged?.Invoke(this, null);
+        }
+        public void GoBack() { if (CanGoBack) { _current--; Show(_history[_current]); HistoryChanged?.Invoke(this, null); } }
+        public void GoForward() { if (CanGoForward) { _current++; Show(_history[_current]); HistoryChanged?.Invoke(this, null); } }
+        /// <summary>Asks for a new window, as a link with a target does in a page.</summary>
+        public void RequestNewWindow(string uri)
+        {
+            var a = new CoreWebView2NewWindowRequestedEventArgs(uri);
+            NewWindowRequested?.Invoke(this, a);
+        }
+        bool Filtered(string uri)
+        {
+            foreach (string f in _filters)
+                if (f.EndsWith("*") ? uri.StartsWith(f.Substring(0, f.Length - 1), StringComparison.OrdinalIgnoreCase) : string.Equals(uri, f, StringComparison.OrdinalIgnoreCase)) return true;
+            return false;
+        }
+        void Show(string uri)
+        {
+            string html = "<p>" + WebUtility.HtmlEncode(uri) + " could not be shown.</p>";
+            if (Filtered(uri))
+            {
+                var a = new CoreWebView2WebResourceRequestedEventArgs(new CoreWebView2WebResourceRequest { Uri = uri });
+                WebResourceRequested?.Invoke(this, a);
+                if (a.Response != null && a.Response.StatusCode == 200 && a.Response.Content != null)
+                    using (var r = new System.IO.StreamReader(a.Response.Content)) html = r.ReadToEnd();
+                else if (a.Response != null)
+                    html = "<p>" + a.Response.StatusCode + " " + WebUtility.HtmlEncode(a.Response.ReasonPhrase ?? "") + "</p>";
+            }
+            _owner.NavigateToString(html);
+        }
     }
 
     public class CoreWebView2CreationProperties

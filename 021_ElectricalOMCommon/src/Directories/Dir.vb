@@ -12,6 +12,7 @@ Public Class Dir
     ''' The constructor is private, so only these shared instances exist.
     ''' </summary>
     Private Sub New(ByVal folder As String)
+        folder = folder.Replace("\"c, Path.DirectorySeparatorChar)
         If Not Directory.Exists(folder) Then
             System.IO.Directory.CreateDirectory(folder)
         End If
