@@ -467,6 +467,8 @@ namespace RevitLinkOM.ContainmentFill
             circuitsTitle.Padding = new Padding(4, 5, 0, 0);
             circuitsTitle.Font = new Font(Font, FontStyle.Bold);
             SetUpGrid(circuits);
+            // Mono ends an edit a tick entered on its own as unticked; a tick is toggled by its click all the same.
+            circuits.EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2;
             circuits.Columns.Add(new DataGridViewCheckBoxColumn { Name = "Include", HeaderText = "In", Width = 34 });
             DataGridViewTextBoxColumn order = TextColumn("No", "No.", 40, true);
             order.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter;
