@@ -80,6 +80,10 @@ namespace MiviTro.Professional.vdObjects
             bool register = document != null && !isDocumentUnregister;
             if (ReferenceEquals(mDocument, document) && mIsDocumentRegister == register)
                 return false;
+            // A collection without a document (such as the tables that collect a selection's
+            // dependencies) refers to its items only: they keep their own document.
+            if (document == null && isDocumentUnregister && mDocument != null)
+                return false;
             mDocument = document;
             mIsDocumentRegister = register;
             if (document != null)

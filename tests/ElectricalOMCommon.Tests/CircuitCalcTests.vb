@@ -1,0 +1,61 @@
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>
+''' The circuit calculations 021 holds: disconnection time at a fault current and the maximum
+''' earth-loop impedance read off a device's curve, and the cable derating factor.
+''' </summary>
+Public Class CircuitCalcTests
+
+    Public Sub New()
+        ProgramData.Prepare()
+    End Sub
+
+    ''' <summary>log-log interpolation between two curve points (I, t).</summary>
+    Private Shared Function CurrentAt(t As Double, i1 As Double, t1 As Double, i2 As Double, t2 As Double) As Double
+        Dim a = (Math.Log10(t2) - Math.Log10(t1)) / (Math.Log10(i2) - Math.Log10(i1))
+        Return 10 ^ ((Math.Log10(t) - (Math.Log10(t1) - a * Math.Log10(i1))) / a)
+    End Function
+
+    <Fact>
+    Public Sub DisconnectionTimeAndMaxZsFromTheFuseCurve()
+        Dim fuse = ProtectiveDeviceTests.LoadFuses()(32)
+        Dim curve As New TimeAmparesCurve(fuse, Nothing, 0, 1, False, 1, Nothing, False)
+
+        ' 400 A lies on the curve at 0.1 s; 325 A between (250 A, 1 s) and (400 A, 0.1 s).
+        Assert.Equal(0.1, getTimeAtFaultByCurve(fuse, 400, 1, curve, Nothing, False, True, 1), 9)
+        Dim t325 = 10 ^ (Math.Log10(1) + (Math.Log10(0.1) - Math.Log10(1)) / (Math.Log10(400) - Math.Log10(250)) * (Math.Log10(325) - Math.Log10(250)))
+        Assert.Equal(t325, getTimeAtFaultByCurve(fuse, 325, 1, curve, Nothing, False, True, 1), 9)
+
+        ' Max Zs for 5 s at 230 V: the current that blows the fuse in 5 s, between 150 A (10 s)
+        ' and 250 A (1 s).
+        Assert.Equal(230 / CurrentAt(5, 150, 10, 250, 1), getMaxZsofDeviceByCurve(5, 230, 1, curve, fuse, Nothing), 9)
+    End Sub
+
+    <Fact>
+    Public Sub MaxZsAtTheFastestTimeOfTheCurveIsItsCurrent()
+        Dim fuse = ProtectiveDeviceTests.LoadFuses()(32)
+        Dim curve As New TimeAmparesCurve(fuse, Nothing, 0, 1, False, 1, Nothing, False)
+
+        ' 0.01 s is the curve's last point, at 600 A.
+        Assert.Equal(230 / 600, getMaxZsofDeviceByCurve(0.01, 230, 1, curve, fuse, Nothing), 9)
+    End Sub
+
+    <Fact>
+    Public Sub SequenceTimeBeyondTheCurveIsItsShortestTime()
+        Dim fuse = ProtectiveDeviceTests.LoadFuses()(32)
+        Dim curve As New TimeAmparesCurve(fuse, Nothing, 0, 1, False, 1, Nothing, False)
+
+        ' The sequence of operation reads the curve past its last point (600 A, 0.01 s).
+        Assert.Equal(0.01, getTimeAtFaultByCurve(fuse, 3000, 1, curve, Nothing, False, True, 1, TimeAtFaultByCurveStudyType.SequenceMax), 9)
+    End Sub
+
+    <Fact>
+    Public Sub CableDeratingFactor()
+        ' In air (method 1): Ca·Cg; Ci counts only under the German regulation.
+        Assert.Equal(0.94 * 0.8, calcCorrectionFactor(Nothing, 0.94, 0.8, 0.5, 1, 1), 9)
+        ' Buried in ducts (method 23): Ca·Cg·Cds, and the 0.9 of BS 7671 for cables in the ground.
+        Assert.Equal(0.94 * 0.8 * 0.85 * 0.9, calcCorrectionFactor(Nothing, 0.94, 0.8, 1, 0.85, 23), 9)
+    End Sub
+
+End Class
