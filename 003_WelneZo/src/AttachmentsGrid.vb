@@ -212,12 +212,12 @@ Public Class AttachmentsGrid
                     ' navigation can find the owner.
                     att.Include = True
                     att._Ref = _certficate
-                    att.Attachment = Functions.ImageToString(myOpenFileDialog.FileName)
+                    att.asq = Functions.ImageToString(myOpenFileDialog.FileName)
                     _certficate.Attachments.Add(att)
                 ElseIf Not _observation Is Nothing Then
                     Dim att As New Attachment
                     att.Include = True
-                    att.Attachment = Functions.ImageToString(myOpenFileDialog.FileName)
+                    att.asq = Functions.ImageToString(myOpenFileDialog.FileName)
                     att._Ref = _observation
                     _observation.Attachments.Add(att)
                 End If
@@ -302,7 +302,7 @@ Public Class AttachmentsGrid
                 Dim myOpenFileDialog As New OpenFileDialog
                 myOpenFileDialog.Filter = "Image Files (*.bmp;*.jpg;*.jpeg;*.gif;*.png)|*.bmp;*.jpg;*.jpeg;*.gif;*.png|All files (*.*)|*.*"
                 If (myOpenFileDialog.ShowDialog() = DialogResult.OK) Then
-                    item.Attachment = Functions.ImageToString(myOpenFileDialog.FileName)
+                    item.asq = Functions.ImageToString(myOpenFileDialog.FileName)
                 End If
             Else
                 Dim att As New PictureEdit

@@ -50,11 +50,11 @@ Public Class BoardCharacteristics
                     ' The incomer device supplies the RCD details only when it reports an IΔn
                     ' above zero. Otherwise a separate incomer RCD is used if present. If neither
                     ' applies, the RCD fields keep their previous values.
-                    If obj.useIncomerSC AndAlso obj.DeviceInIncomerSC.get_IDn_RCD(obj._DeviceSettingsIncomer) > 0 Then
+                    If obj.useIncomerSC AndAlso obj.DeviceInIncomerSC.IDn_RCD(obj._DeviceSettingsIncomer) > 0 Then
                         TextBoxExRCD_BSEN.Text = obj.DeviceInIncomerSC.DeviceFamelyParent.Compliance
                         ' The RCD pole count is taken from the board's phase count.
                         TextBoxExRCD_Poles.Text = obj.type
-                        TextBoxExRCD_mA.Text = obj.DeviceInIncomerSC.get_IDn_RCD(obj._DeviceSettingsIncomer)
+                        TextBoxExRCD_mA.Text = obj.DeviceInIncomerSC.IDn_RCD(obj._DeviceSettingsIncomer)
                     Else
                         If obj._useIncomerEarth Then
                             TextBoxExRCD_BSEN.Text = obj.DeviceInIncomerRCD.DeviceFamelyParent.Compliance

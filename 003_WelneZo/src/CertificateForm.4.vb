@@ -417,7 +417,7 @@ Partial Public Class CertificateForm
                 ' limitations and then each row's limitations, in the order they are listed.
                 For Each l As Limitation In c.Limitations
                     Dim lrow As LimitationsDataSet.LimitationRow = ds.Limitation.NewLimitationRow()
-                    lrow.Limitation = l.Limitation
+                    lrow.Limitation = l.asr
                     lrow.Reference = l.Reference
                     lrow.Type = l.Type
                     ds.Limitation.AddLimitationRow(lrow)
@@ -429,7 +429,7 @@ Partial Public Class CertificateForm
                 For Each ii As InspectedItem In eicr.InspectrionItems
                     If Not ii.Limitation Is Nothing Then
                         Dim lrow As LimitationsDataSet.LimitationRow = ds.Limitation.NewLimitationRow()
-                        lrow.Limitation = ii.Limitation.Limitation
+                        lrow.Limitation = ii.Limitation.asr
                         lrow.Reference = ii.Limitation.Reference
                         lrow.Type = ii.Limitation.Type
 
@@ -489,7 +489,7 @@ Partial Public Class CertificateForm
                     Dim arow As AttachmentsDataSet.AttachmentRow = ads.Attachment.NewAttachmentRow()
                     ' Attachments are held as strings. Each one is turned into an image and then
                     ' into bytes for the report's image column.
-                    arow.image = ImageToByte(StringToImage(a.Attachment), Nothing)
+                    arow.image = ImageToByte(StringToImage(a.asq), Nothing)
                     arow.description = a.Description
                     arow.notes = a.Notes
                     ads.Attachment.AddAttachmentRow(arow)
@@ -516,7 +516,7 @@ Partial Public Class CertificateForm
                 If Not ins.Limitation Is Nothing Then
 
                     Dim lrow As LimitationsDataSet.LimitationRow = d.Limitation.NewLimitationRow()
-                    lrow.Limitation = ins.Limitation.Limitation
+                    lrow.Limitation = ins.Limitation.asr
                     lrow.Reference = ins.Limitation.Reference
                     lrow.Type = ins.Limitation.Type
                     d.Limitation.AddLimitationRow(lrow)
@@ -528,7 +528,7 @@ Partial Public Class CertificateForm
         If dbt.LimitationsCount > 0 Then
             For Each l As Limitation In dbt.Limitations
                 Dim lrow As LimitationsDataSet.LimitationRow = d.Limitation.NewLimitationRow()
-                lrow.Limitation = l.Limitation
+                lrow.Limitation = l.asr
                 lrow.Reference = l.Reference
                 lrow.Type = l.Type
                 d.Limitation.AddLimitationRow(lrow)
@@ -539,7 +539,7 @@ Partial Public Class CertificateForm
             If r.LimitationsCount > 0 Then
                 For Each l As Limitation In r.Limitations
                     Dim lrow As LimitationsDataSet.LimitationRow = d.Limitation.NewLimitationRow()
-                    lrow.Limitation = l.Limitation
+                    lrow.Limitation = l.asr
                     lrow.Reference = l.Reference
                     lrow.Type = l.Type
                     d.Limitation.AddLimitationRow(lrow)
@@ -561,7 +561,7 @@ Partial Public Class CertificateForm
                     For Each ats As Attachment In ob.Attachments
                         If ats.Include Then
                             Dim arow As AttachmentsDataSet.AttachmentRow = d.Attachment.NewAttachmentRow()
-                            arow.image = ImageToByte(StringToImage(ats.Attachment), Nothing)
+                            arow.image = ImageToByte(StringToImage(ats.asq), Nothing)
                             arow.description = ob.Reference & ":" & ats.Description
                             arow.notes = ats.Notes
                             d.Attachment.AddAttachmentRow(arow)
@@ -579,7 +579,7 @@ Partial Public Class CertificateForm
                         For Each ats As Attachment In ob.Attachments
                             If ats.Include Then
                                 Dim arow As AttachmentsDataSet.AttachmentRow = d.Attachment.NewAttachmentRow()
-                                arow.image = ImageToByte(StringToImage(ats.Attachment), Nothing)
+                                arow.image = ImageToByte(StringToImage(ats.asq), Nothing)
                                 arow.description = ob.Reference & ":" & ats.Description
                                 arow.notes = ats.Notes
                                 d.Attachment.AddAttachmentRow(arow)

@@ -49,6 +49,18 @@ Public MustInherit Class CertificatePagesHost
         Next
     End Sub
 
+    ''' <summary>
+    ''' Fills the pages that take MobileEOM data (FillMobileEOM) from a MobileEOM export the user picks.
+    ''' </summary>
+    Public Sub FillMobileEOM()
+        Dim x As XDocument = UKForms.GetMobileEOMXdoc(_main, False)
+        If x Is Nothing OrElse x.Root Is Nothing Then Exit Sub
+        For Each page As Control In _pages
+            Dim m = page.GetType().GetMethod("FillMobileEOM", New Type() {GetType(XElement)})
+            If m IsNot Nothing Then m.Invoke(page, New Object() {x.Root})
+        Next
+    End Sub
+
     Public Sub Close()
         For Each page As Object In _pages
             page.Close()

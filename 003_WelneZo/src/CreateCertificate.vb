@@ -375,11 +375,11 @@ Public Class CreateCertificate
             ' ones, the same mapping Load uses to set the combo.
             If TypeOf FromCertificate Is ElectricalOMCommon.ElectricalInstallationCertificate OrElse TypeOf FromCertificate Is ElectricalOMCommon.ElectricalInstallationConditionReport Then
                 Dim bDropChanged As Boolean = False
-                If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR AndAlso ComboBoxCategory.SelectedIndex = 1 Then
+                If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_Domestic AndAlso ComboBoxCategory.SelectedIndex = 1 Then
                     FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC
                     bDropChanged = True
                 ElseIf FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC AndAlso ComboBoxCategory.SelectedIndex = 0 Then
-                    FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR
+                    FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_Domestic
                     bDropChanged = True
                 ElseIf FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_Minor AndAlso ComboBoxCategory.SelectedIndex = 1 Then
                     FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_Minor
@@ -532,7 +532,7 @@ Public Class CreateCertificate
                         Exit Sub
                     End If
                 End If
-                If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC Then
+                If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_Domestic OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC Then
                     If est = EnumStandard.BS7671_2018 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation Then
                         TreeView1.SelectedNode = n1
                         Exit Sub
@@ -610,7 +610,7 @@ Public Class CreateCertificate
             If FromCertificate.AssociatedAddressID IsNot Nothing Then SearchLookUpEdit2.EditValue = FromCertificate.AssociatedAddressID
             If FromCertificate.AssociatedCompanyID IsNot Nothing Then SearchLookUpEdit4.EditValue = FromCertificate.AssociatedCompanyID
             If FromCertificate.AssociatedEngineerID IsNot Nothing Then SearchLookUpEdit3.EditValue = FromCertificate.AssociatedEngineerID
-            If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2022 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2022_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2024 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2024_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2026 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2026_Minor Then
+            If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_Domestic OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2022 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2022_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2024 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2024_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2026 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2026_Minor Then
                 ComboBoxCategory.SelectedIndex = 0
             ElseIf FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2022 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2022_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2024 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2024_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2026 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2026_Minor Then
                 ComboBoxCategory.SelectedIndex = 1

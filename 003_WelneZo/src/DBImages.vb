@@ -45,14 +45,14 @@ Public Class DBImages
             _dbtest._Attachment1 = Nothing
         Else
             Dim tmpAttachment = New Attachment
-            tmpAttachment.Attachment = Functions.ImageToString(PictureEdit1.Image, Nothing)
+            tmpAttachment.asq = Functions.ImageToString(PictureEdit1.Image, Nothing)
             _dbtest._Attachment1 = tmpAttachment
         End If
         If PictureEdit2.Image Is Nothing Then
             _dbtest._Attachment2 = Nothing
         Else
             Dim tmpAttachment = New Attachment
-            tmpAttachment.Attachment = Functions.ImageToString(PictureEdit2.Image, Nothing)
+            tmpAttachment.asq = Functions.ImageToString(PictureEdit2.Image, Nothing)
             _dbtest._Attachment2 = tmpAttachment
         End If
         Me.DialogResult = Windows.Forms.DialogResult.OK

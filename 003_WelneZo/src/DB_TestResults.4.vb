@@ -166,7 +166,7 @@ Partial Public Class DB_TestResults
                             Dim frm As New AutoLim
                             If MessageBox.Show("Set LIMitation?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes AndAlso frm.ShowDialog = Windows.Forms.DialogResult.OK Then
 
-                                l.Limitation = frm.TextBoxEx1.Text
+                                l.asr = frm.TextBoxEx1.Text
                                 If frm.RadioButton1.Checked Then
                                     l.Type = "Agreed"
                                 Else

@@ -145,7 +145,7 @@ Partial Public Class DB_TestResults
                 Dim rec As New Limitation()
                 rec._Ref = row
                 rec.IsDBRowGeneral = True
-                rec.Limitation = f.TextBoxEx1.Text
+                rec.asr = f.TextBoxEx1.Text
                 If f.RadioButton1.Checked Then
                     rec.Type = "Agreed"
                 Else
@@ -204,7 +204,7 @@ Partial Public Class DB_TestResults
                 ' Unlike the record from the general-limitation toggle, this one is not marked
                 ' IsDBRowGeneral.
                 rec._Ref = row
-                rec.Limitation = f.TextBoxEx1.Text
+                rec.asr = f.TextBoxEx1.Text
                 If f.RadioButton1.Checked Then
                     rec.Type = "Agreed"
                 Else

@@ -211,7 +211,7 @@ Partial Class DomesticInspectionItemsReport
         ' InspectionItemsDataSet1
         ' 
         InspectionItemsDataSet1.DataSetName = "InspectionItemsDataSet"
-        InspectionItemsDataSet1.SchemaSerializationMode = Data.SchemaSerializationMode.IncludeSchema
+        InspectionItemsDataSet1.SchemaSerializationMode = Global.System.Data.SchemaSerializationMode.IncludeSchema
         ' 
         ' DetailReport3
         ' 

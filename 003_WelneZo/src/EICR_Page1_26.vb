@@ -44,7 +44,7 @@ Public Class EICR_Page1_26
                                    "Visual inspection only.",
                                    "None."}
 
-    Private _ukctrl As EICR_TabPages_26
+    Private _ukctrl As Object
 
     ''' <summary>
     ''' Switches the date editor to the current culture's short date pattern ("d") with typing
@@ -182,7 +182,7 @@ Public Class EICR_Page1_26
         _cert = Nothing
     End Sub
 
-    Public Sub init(cert As CertificateBase, ukctrl As EICR_TabPages_26)
+    Public Sub init(cert As CertificateBase, ukctrl As Object)
         ' Runs once per instance. A second call would otherwise add another set of popup items and
         ' click handlers.
         If _isInit Then Exit Sub
@@ -265,7 +265,7 @@ Public Class EICR_Page1_26
     ''' the parent's description dictionary. The premises boxes, Text_Other and C_RecordsAvailable
     ''' are not registered.
     ''' </summary>
-    Public Sub LoadData(c As ElectricalInstallationConditionReport, ukctrl As EICR_TabPages_26)
+    Public Sub LoadData(c As ElectricalInstallationConditionReport, ukctrl As Object)
         _cert = c
         _ukctrl = ukctrl
         Dim dicDesc = ukctrl._parent.DicControlDesc

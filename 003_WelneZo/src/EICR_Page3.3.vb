@@ -44,7 +44,7 @@ Partial Public Class EICR_Page3
                         TextEditMainSwitchVoltage.Text = db1.DeviceInIncomerSC.BreakingCapacityPoints(0).Volts
                         If TextEditMainSwitchVoltage.Text = "415" Then TextEditMainSwitchVoltage.Text = "415/240"
                     Else
-                        If db1.type = enumView.db_three_phase Then
+                        If db1.type = 3 Then
                             ' Math.Round with no digits gives a whole number and rounds halves to
                             ' even, so 400.5 gives 400.
                             TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsThreePhase)
@@ -58,7 +58,7 @@ Partial Public Class EICR_Page3
                         TextEditMainSwitchRating.Text = db1.IncomerInn_RCD
                         ' An RCD incomer has no setting here, so any earlier setting is cleared.
                         TextEditMainSwitchSetting.Text = ""
-                        If db1.type = enumView.db_three_phase Then
+                        If db1.type = 3 Then
                             TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsThreePhase)
                         Else
                             TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsPhase)
@@ -70,7 +70,7 @@ Partial Public Class EICR_Page3
                             ' As with the RCD incomer, an isolating switch has no setting, so the
                             ' field is cleared.
                             TextEditMainSwitchSetting.Text = ""
-                            If db1.type = enumView.db_three_phase Then
+                            If db1.type = 3 Then
                                 TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsThreePhase)
                             Else
                                 TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsPhase)
@@ -85,7 +85,7 @@ Partial Public Class EICR_Page3
             'supply conductor:
             If db1.HideConductor = False Then
                 ' Any material other than cs_copper is shown as Aluminium.
-                If db1.cable_element = enumView.cs_copper Then
+                If db1.cable_element = enumElementType.Copper Then
                     ComboBoxEditSupplyConductorMaterial.Text = "Copper"
                 Else
                     ComboBoxEditSupplyConductorMaterial.Text = "Aluminium"

@@ -49,7 +49,7 @@ Partial Public Class EICR_Page3_26
         ' The board is the first node of the active supply. With no supply or no nodes it stays
         ' Nothing, and only the supply-level fields further down are filled.
         Dim db As db = Nothing
-        Dim supply = ActiveMain.ActiveSupply
+        Dim supply = Functions._ActiveMain().ActiveSupply
         If supply IsNot Nothing Then
 
             If supply.Nodes.Count > 0 Then
@@ -125,7 +125,7 @@ Partial Public Class EICR_Page3_26
             ' hidden and meter tails are not used, the conductor fields keep their previous
             ' values.
             If Not db.HideConductor Then
-                If db.cable_element = CablesFromRegularCables.EnumType.Copper Then
+                If db.cable_element = enumElementType.Copper Then
                     ComboBoxEditSupplyConductorMaterial.Text = "Copper"
                 Else
                     ComboBoxEditSupplyConductorMaterial.Text = "Aluminium"

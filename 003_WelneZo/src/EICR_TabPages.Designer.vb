@@ -24,7 +24,7 @@ Partial Class EICR_TabPages
     Private Sub InitializeComponent()
         Me.TabPane1 = New DevExpress.XtraBars.Navigation.TabPane()
         Me.TabNavigationPage1 = New DevExpress.XtraBars.Navigation.TabNavigationPage()
-        Me.EicR_Page11 = New WelneZo.EICR_Page1()
+        Me.EicR_Page11 = New WelneZo.EICR_Page1_26()
         Me.TabNavigationPage2 = New DevExpress.XtraBars.Navigation.TabNavigationPage()
         Me.EicR_Page31 = New WelneZo.EICR_Page3()
         Me.TabNavigationInspection = New DevExpress.XtraBars.Navigation.TabNavigationPage()
@@ -167,7 +167,7 @@ Partial Class EICR_TabPages
     End Sub
     Public WithEvents TabPane1 As DevExpress.XtraBars.Navigation.TabPane
     Public WithEvents TabNavigationPage1 As DevExpress.XtraBars.Navigation.TabNavigationPage
-    Public WithEvents EicR_Page11 As WelneZo.EICR_Page1
+    Public WithEvents EicR_Page11 As WelneZo.EICR_Page1_26
     Public WithEvents TabNavigationPage2 As DevExpress.XtraBars.Navigation.TabNavigationPage
     Public WithEvents EicR_Page31 As WelneZo.EICR_Page3
     Public WithEvents TabNavigationInspection As DevExpress.XtraBars.Navigation.TabNavigationPage

@@ -52,7 +52,7 @@ Public Class EICR_TabPages_26
 
     Public Function print(Optional silentPdf As Boolean = False) As String
         Dim r As New EICR_Report_26
-        Dim rguilde1 As New EICR_Guildance_Report_26
+        Dim rguilde1 As New EICR_Guildance_Report_22
 
         ' Status text is used as the watermark; free and education licences replace it, even on
         ' issued reports.
@@ -70,7 +70,7 @@ Public Class EICR_TabPages_26
             r.Watermark.TextDirection = DevExpress.XtraPrinting.Drawing.DirectionMode.ForwardDiagonal
         End If
 
-        Dim s As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.ObservationRecType
+        Dim s As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.Code
         ' Index 0 or none selected keeps the default record type ordering; otherwise the index is
         ' taken as the sorting style.
         If EicR_Observations1.ToolStripComboBoxSort.SelectedIndex > 0 Then

@@ -26,7 +26,7 @@ Partial Class EIC_TabPages_22
         TabNavigationPage1 = New DevExpress.XtraBars.Navigation.TabNavigationPage()
         ElectricalInstalltionCertifiacatePage11 = New ElectricalInstalltionCertifiacatePage1_22()
         TabNavigationPage2 = New DevExpress.XtraBars.Navigation.TabNavigationPage()
-        ElectricalInstalltionCertifiacatePage21 = New ElectricalInstalltionCertifiacatePage2_22()
+        ElectricalInstalltionCertifiacatePage21 = New ElectricalInstalltionCertifiacatePage2_26()
         TabNavigationPage3 = New DevExpress.XtraBars.Navigation.TabNavigationPage()
         ScheduleOfInspectionItems1 = New ScheduleOfInspectionItems()
         TabNavigationPageDBs = New DevExpress.XtraBars.Navigation.TabNavigationPage()
@@ -146,7 +146,7 @@ Partial Class EIC_TabPages_22
     Friend WithEvents TabNavigationPage1 As DevExpress.XtraBars.Navigation.TabNavigationPage
     Friend WithEvents ElectricalInstalltionCertifiacatePage11 As ElectricalInstalltionCertifiacatePage1_22
     Friend WithEvents TabNavigationPage2 As DevExpress.XtraBars.Navigation.TabNavigationPage
-    Friend WithEvents ElectricalInstalltionCertifiacatePage21 As ElectricalInstalltionCertifiacatePage2_22
+    Friend WithEvents ElectricalInstalltionCertifiacatePage21 As ElectricalInstalltionCertifiacatePage2_26
     Friend WithEvents TabNavigationPage3 As DevExpress.XtraBars.Navigation.TabNavigationPage
     Friend WithEvents ScheduleOfInspectionItems1 As ScheduleOfInspectionItems
     Friend WithEvents TabNavigationPageDBs As DevExpress.XtraBars.Navigation.TabNavigationPage

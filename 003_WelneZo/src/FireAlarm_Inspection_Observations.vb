@@ -201,7 +201,7 @@ Public Class FireAlarm_Inspection_Observations
     ''' BindingList built from an array copy, so new items must be added to the owner lists and then
     ''' reloaded.
     ''' </summary>
-    Public Sub reload(dbTest As DBTest, Optional Sort As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.FirstOrderedByITemNo)
+    Public Sub reload(dbTest As DBTest, Optional Sort As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.InspectionItem)
         GridControl1.DataSource = Nothing
 
         Dim old As New List(Of DBObservation)
@@ -216,7 +216,7 @@ Public Class FireAlarm_Inspection_Observations
         RefreshCounts()
     End Sub
 
-    Public Sub reload(dbrow As DBRow, Optional Sort As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.FirstOrderedByITemNo)
+    Public Sub reload(dbrow As DBRow, Optional Sort As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.InspectionItem)
         GridControl1.DataSource = Nothing
         DBObservation.FixObservationIndexes(dbrow.Observations, Sort)
         GridControl1.DataSource = New BindingList(Of DBObservation)(dbrow.Observations.ToArray)
@@ -224,7 +224,7 @@ Public Class FireAlarm_Inspection_Observations
         RefreshCounts()
     End Sub
 
-    Public Sub reload(inspectionItem As InspectedItem, Optional Sort As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.FirstOrderedByITemNo)
+    Public Sub reload(inspectionItem As InspectedItem, Optional Sort As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.InspectionItem)
         GridControl1.DataSource = Nothing
         DBObservation.FixObservationIndexes(inspectionItem.Observations, Sort)
 
@@ -272,7 +272,7 @@ Public Class FireAlarm_Inspection_Observations
         reload(cert, CType(cert.ObservationsSorting, DBObservation.EnumSortingStyle))
     End Sub
 
-    Public Sub reload(cert As FireAlarm5_Inspection, Optional sort As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.FirstOrderedByITemNo)
+    Public Sub reload(cert As FireAlarm5_Inspection, Optional sort As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.InspectionItem)
         ' Taken before unbinding, because the focused row is lost once DataSource is Nothing.
         Dim focused As DBObservation = CType(GridView1.GetFocusedRow, DBObservation)
 
@@ -332,7 +332,7 @@ Public Class FireAlarm_Inspection_Observations
     ''' restored by position, not by object; after a removal it lands on the row that moved into
     ''' that place.
     ''' </summary>
-    Public Sub reload(Optional sort As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.FirstOrderedByITemNo)
+    Public Sub reload(Optional sort As DBObservation.EnumSortingStyle = DBObservation.EnumSortingStyle.InspectionItem)
         If Me.Reference IsNot Nothing Then
             Dim index As Integer = GridView1.FocusedRowHandle
             reload(Me.Reference, sort)
@@ -439,7 +439,7 @@ Public Class FireAlarm_Inspection_Observations
                 _dbtest.Observations.Remove(j)
                 _dbtest.Observations.Insert(ConditionIndex - 1, j)
                 ' Renumbered before rebinding so Item No. shows the new order.
-                DBObservation.FixObservationIndexes(_dbtest.Observations, DBObservation.EnumSortingStyle.FirstOrderedByITemNo)
+                DBObservation.FixObservationIndexes(_dbtest.Observations, DBObservation.EnumSortingStyle.InspectionItem)
                 GridControl1.RefreshDataSource()
                 GridControl1.DataSource = New BindingList(Of DBObservation)(_dbtest.Observations.ToArray)
                 GridView1.FocusedRowHandle = ConditionIndex - 1
@@ -456,7 +456,7 @@ Public Class FireAlarm_Inspection_Observations
                 Dim j As DBObservation = _dbtest.Observations(ConditionIndex)
                 _dbtest.Observations.Remove(j)
                 _dbtest.Observations.Insert(ConditionIndex + 1, j)
-                DBObservation.FixObservationIndexes(_dbtest.Observations, DBObservation.EnumSortingStyle.FirstOrderedByITemNo)
+                DBObservation.FixObservationIndexes(_dbtest.Observations, DBObservation.EnumSortingStyle.InspectionItem)
                 GridControl1.RefreshDataSource()
                 GridControl1.DataSource = New BindingList(Of DBObservation)(_dbtest.Observations.ToArray)
                 GridView1.FocusedRowHandle = ConditionIndex + 1
@@ -613,7 +613,7 @@ Public Class FireAlarm_Inspection_Observations
         End If
     End Sub
 
-    Public Function getReportFireAlarm() As ObservationsReport
+    Public Function getReportFireAlarm() As ObservationsReport_26
         Dim ds As New ObservationsDataSet
         Dim ii As Integer = 0
         Dim C1T As Integer, C2T As Integer, C3T As Integer, FIT As Integer, RT As Integer
@@ -671,7 +671,7 @@ Public Class FireAlarm_Inspection_Observations
         res.FI = FI_txt
         ds.Results.AddResultsRow(res)
 
-        Dim report As New ObservationsReport
+        Dim report As New ObservationsReport_26
 
         If GlobalData.ColorCodesUKForms Then
             report.Parameters("C1Color").Value = DBObservation.getCodeColor("C1").ToArgb

@@ -115,7 +115,7 @@ Public Class MW_TabPages_22
                     End If
                     ' A device with a residual rating above zero takes precedence over a separate
                     ' RCD. The delay field is written only in this branch.
-                    If e.useCPD AndAlso e.DeviceInSC.get_IDn_RCD(e.DeviceSettings) > 0 Then
+                    If e.useCPD AndAlso e.DeviceInSC.IDn_RCD(e.DeviceSettings) > 0 Then
                         Me.MinorWorks_Page11.RCD_BSEN.Text = e.DeviceInSC.DeviceFamelyParent.ComplianceForVELROTEC
                         Me.MinorWorks_Page11.RCD_Type.Text = e.rcbo_type
                         Me.MinorWorks_Page11.RCD_IDn.Text = e.IDn_RCD

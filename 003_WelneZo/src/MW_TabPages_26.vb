@@ -115,7 +115,7 @@ Public Class MW_TabPages_26
                     End If
                     ' A device with a residual rating above zero takes precedence over a separate
                     ' RCD. The delay field is written only in this branch.
-                    If e.useCPD AndAlso e.DeviceInSC.get_IDn_RCD(e.DeviceSettings) > 0 Then
+                    If e.useCPD AndAlso e.DeviceInSC.IDn_RCD(e.DeviceSettings) > 0 Then
                         Me.MinorWorks_Page11.RCD_BSEN.Text = e.DeviceInSC.DeviceFamelyParent.ComplianceForVELROTEC
                         Me.MinorWorks_Page11.RCD_Type.Text = e.rcbo_type
                         Me.MinorWorks_Page11.RCD_IDn.Text = e.IDn_RCD
@@ -227,7 +227,7 @@ Public Class MW_TabPages_26
 
         _parent.AddLimitationsNodesAndAttachmentsToReport(_report)
 
-        Dim g As New MW_Guildance_Report_26
+        Dim g As New MW_Guildance_Report_17
         g.CreateDocument()
 
         _report.Pages.AddRange(g.Pages)

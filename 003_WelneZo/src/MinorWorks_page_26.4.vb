@@ -137,7 +137,7 @@ Partial Public Class MinorWorks_Page_26
                 Dim p As Double = If(ComboBoxDeviceMaxZsPer.Text.Contains("80"), 0.8 / 1, 1 / 1)
                 ' RadioButton1 selects the 0.4 s disconnection time and the other choice selects 5
                 ' s. Unlike the curve path, this result is neither reduced by 0.95 nor rounded.
-                Dim v As Double = DBRow.getBSENMaxZs(d, PD_BSEN.Text, PD_Type.Text, If(M.RadioButton1.Checked, 0.4, 5), DeviceType.EnumDeviceInType.BS3036) * p
+                Dim v As Double = DBRow.getBSENMaxZs(d, PD_BSEN.Text, PD_Type.Text, If(M.RadioButton1.Checked, 0.4, 5), DeviceType.EnumDeviceInType.Fuse) * p
                 ' Because p is always 0.8 or 1, a lookup result of zero or less stays zero or less
                 ' here and is treated as a failed table match.
                 If v > 0 Then

@@ -181,7 +181,7 @@ Public Class Observations
     ''' Initializes the observations for a test.
     ''' </summary>
     ''' <param name="dbTest"></param>
-    Public Sub reload(dbTest As ElectricalOMCommon.DBTest, Optional Sort As ElectricalOMCommon.DBObservation.EnumSortingStyle = ElectricalOMCommon.DBObservation.EnumSortingStyle.BS7671)
+    Public Sub reload(dbTest As ElectricalOMCommon.DBTest, Optional Sort As ElectricalOMCommon.DBObservation.EnumSortingStyle = ElectricalOMCommon.DBObservation.EnumSortingStyle.Code)
         ' The old binding is dropped before the combined list is rebuilt from the test and all of
         ' its rows.
         GridControl1.DataSource = Nothing
@@ -198,14 +198,14 @@ Public Class Observations
         GridControl1.RefreshDataSource()
         RefreshCounts()
     End Sub
-    Public Sub reload(dbrow As ElectricalOMCommon.DBRow, Optional Sort As ElectricalOMCommon.DBObservation.EnumSortingStyle = ElectricalOMCommon.DBObservation.EnumSortingStyle.BS7671)
+    Public Sub reload(dbrow As ElectricalOMCommon.DBRow, Optional Sort As ElectricalOMCommon.DBObservation.EnumSortingStyle = ElectricalOMCommon.DBObservation.EnumSortingStyle.Code)
         GridControl1.DataSource = Nothing
         ElectricalOMCommon.DBObservation.FixObservationIndexes(dbrow.Observations, Sort)
         GridControl1.DataSource = New BindingList(Of ElectricalOMCommon.DBObservation)(dbrow.Observations.ToArray)
         GridControl1.RefreshDataSource()
         RefreshCounts()
     End Sub
-    Public Sub reload(inspectionItem As ElectricalOMCommon.InspectedItem, Optional Sort As ElectricalOMCommon.DBObservation.EnumSortingStyle = ElectricalOMCommon.DBObservation.EnumSortingStyle.BS7671)
+    Public Sub reload(inspectionItem As ElectricalOMCommon.InspectedItem, Optional Sort As ElectricalOMCommon.DBObservation.EnumSortingStyle = ElectricalOMCommon.DBObservation.EnumSortingStyle.Code)
         GridControl1.DataSource = Nothing
         ElectricalOMCommon.DBObservation.FixObservationIndexes(inspectionItem.Observations, Sort)
         GridControl1.DataSource = New BindingList(Of ElectricalOMCommon.DBObservation)(inspectionItem.Observations.ToArray)
@@ -266,7 +266,7 @@ Public Class Observations
         End If
     End Sub
 
-    Public Sub reload(cert As ElectricalOMCommon.ElectricalInstallationConditionReport, Optional sort As ElectricalOMCommon.DBObservation.EnumSortingStyle = ElectricalOMCommon.DBObservation.EnumSortingStyle.BS7671, Optional forceRemove As Boolean = False)
+    Public Sub reload(cert As ElectricalOMCommon.ElectricalInstallationConditionReport, Optional sort As ElectricalOMCommon.DBObservation.EnumSortingStyle = ElectricalOMCommon.DBObservation.EnumSortingStyle.Code, Optional forceRemove As Boolean = False)
         ' The focused observation is captured before the data source is dropped. After the
         ' rebuild, its position in the new list is used as the row handle, which holds because
         ' sorting and grouping are disabled on every column.
@@ -319,7 +319,7 @@ Public Class Observations
         End If
     End Sub
 
-    Public Sub reload(Optional sort As ElectricalOMCommon.DBObservation.EnumSortingStyle = ElectricalOMCommon.DBObservation.EnumSortingStyle.BS7671)
+    Public Sub reload(Optional sort As ElectricalOMCommon.DBObservation.EnumSortingStyle = ElectricalOMCommon.DBObservation.EnumSortingStyle.Code)
         If Reference IsNot Nothing Then
             Dim f As Integer = GridView1.FocusedRowHandle
             ' Reference is typed Object, so the overload is chosen at run time from its actual
@@ -957,7 +957,7 @@ Public Class Observations
             rep_26.CreateDocument()
             Return rep_26
         Else
-            Dim rep As New ObservationsReport()
+            Dim rep As New ObservationsReport_26()
             If ElectricalOMCommon.GlobalData.ColorCodesUKForms Then
                 rep.Parameters("C1Color").Value = ElectricalOMCommon.DBObservation.getCodeColor("C1").ToArgb
                 rep.Parameters("C2Color").Value = ElectricalOMCommon.DBObservation.getCodeColor("C2").ToArgb

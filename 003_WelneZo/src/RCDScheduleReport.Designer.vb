@@ -854,7 +854,7 @@ Partial Class RCDScheduleReport
         ' DbCircuitResultsDataSet1
         ' 
         DbCircuitResultsDataSet1.DataSetName = "DBCircuitResultsDataSet"
-        DbCircuitResultsDataSet1.SchemaSerializationMode = Data.SchemaSerializationMode.IncludeSchema
+        DbCircuitResultsDataSet1.SchemaSerializationMode = Global.System.Data.SchemaSerializationMode.IncludeSchema
         ' 
         ' DetailReport
         ' 

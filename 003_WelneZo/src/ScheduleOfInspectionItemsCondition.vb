@@ -197,7 +197,7 @@ Public Class ScheduleOfInspectionItemsCondition
                                 ElseIf i.Outcome.ToLower = "lim" Then
                                     i.Limitation = New Limitation
                                     i.Limitation._Ref = i
-                                    i.Limitation.Limitation = ""
+                                    i.Limitation.asr = ""
                                     i.Limitation.Type = "Agreed"
                                     lims += 1
                                 End If
@@ -249,7 +249,7 @@ Public Class ScheduleOfInspectionItemsCondition
 
                             Dim lim As New Limitation
                             lim._Ref = it
-                            lim.Limitation = autolim.TextBoxEx1.Text
+                            lim.asr = autolim.TextBoxEx1.Text
                             If autolim.RadioButton1.Checked Then
                                 lim.Type = "Agreed"
                             Else
@@ -597,20 +597,20 @@ Public Class ScheduleOfInspectionItemsCondition
                     Dim list As New List(Of InsepctionItemBase)
                     If CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_ChargingStation_Domestic OrElse CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_ChargingStation_NonDomestic OrElse CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_PV_DB OrElse CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_PV_Sub Then
                         If CType(_reference, DBTest).Certificate.ReducedEICInspectionItems Then
-                            UKFormsShares.InitSimplifiedItemsEIC(list, False, _reference)
+                            UKFormsShares.UKFormsShares.InitSimplifiedItemsEIC(list, False, _reference)
                         Else
-                            UKFormsShares.InitInspectionItemsEIC_Domestic(list, False, _reference)
+                            UKFormsShares.UKFormsShares.InitInspectionItemsEIC_Domestic(list, False, _reference)
                         End If
                     ElseIf CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_Sub_Deisolation OrElse CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_Sub_NewConnection Then
                         If CType(_reference, DBTest).Certificate.ReducedEICInspectionItems Then
-                            UKFormsShares.InitSimplifiedItemsEIC(list, False, _reference)
+                            UKFormsShares.UKFormsShares.InitSimplifiedItemsEIC(list, False, _reference)
                         Else
-                            UKFormsShares.InitInspectionItemsEIC_Domestic(list, False, _reference)
+                            UKFormsShares.UKFormsShares.InitInspectionItemsEIC_Domestic(list, False, _reference)
                         End If
                     ElseIf CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEIC_Domestic Then
-                        UKFormsShares.InitInspectionItemsEIC_Domestic(list, False, _reference)
+                        UKFormsShares.UKFormsShares.InitInspectionItemsEIC_Domestic(list, False, _reference)
                     Else
-                        UKFormsShares.InitInspectionItemsEIC(list, False, _reference)
+                        UKFormsShares.UKFormsShares.InitInspectionItemsEIC(list, False, _reference)
                     End If
 
                     CType(_reference, DBTest).InspectrionItems = InspectedItem.CloneFromBaseList(list, _reference)
@@ -619,9 +619,9 @@ Public Class ScheduleOfInspectionItemsCondition
                     oldItems = CType(_reference, DBTest)._InspectionItems
                     Dim list As New List(Of InsepctionItemBase)
                     If CType(_reference, DBTest).Certificate.Category = CBase.EnumCertificateCategory.eEICR_Domestic Then
-                        UKFormsShares.InitInspectionItemsEICR_Domestic(list, False, _reference)
+                        UKFormsShares.UKFormsShares.InitInspectionItemsEICR_Domestic(list, False, _reference)
                     Else
-                        UKFormsShares.InitInspectionItemsEICR(list, False, _reference)
+                        UKFormsShares.UKFormsShares.InitInspectionItemsEICR(list, False, _reference)
                     End If
 
                     CType(_reference, DBTest).InspectrionItems = InspectedItem.CloneFromBaseList(list, _reference)
@@ -731,7 +731,7 @@ Public Class ScheduleOfInspectionItemsCondition
                             Else
                                 Dim lim As New Limitation
                                 lim._Ref = it
-                                lim.Limitation = ""
+                                lim.asr = ""
                                 lim.Type = "Agreed"
                                 it.Limitation = lim
 

@@ -5,6 +5,10 @@ Imports Xunit
 ''' <summary>Creating certificates from the main screen's choice, and the submission record.</summary>
 Public Class CertificateJobTests
 
+    Public Sub New()
+        ProgramData.Prepare()
+    End Sub
+
     <Fact>
     Public Sub CreateGivesTheEditionAndDomesticCategoryOfTheChosenForm()
         Dim c As CertificateBase = UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2026, CertificateBase.EnumCertificateType.ElectricalInstallation, True)

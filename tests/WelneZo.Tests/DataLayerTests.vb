@@ -6,6 +6,10 @@ Imports Xunit
 <Collection("UKFormsDatabase")>
 Public Class DataLayerTests
 
+    Public Sub New()
+        ProgramData.Prepare()
+    End Sub
+
     <Fact>
     Public Sub FirstUseCreatesEveryTableOfTheDataSet()
         Using db As New TempDatabase()

@@ -12,6 +12,10 @@ Imports Xunit
 ''' </summary>
 Public Class EmailRelayTests
 
+    Public Sub New()
+        ProgramData.Prepare()
+    End Sub
+
     ''' <summary>Answers one SMTP session and keeps the message data it receives.</summary>
     Private Class OneMailServer
         Private ReadOnly listener As New TcpListener(IPAddress.Loopback, 0)

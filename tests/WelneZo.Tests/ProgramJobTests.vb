@@ -7,6 +7,10 @@ Imports Xunit
 <Collection("UKFormsDatabase")>
 Public Class ProgramJobTests
 
+    Public Sub New()
+        ProgramData.Prepare()
+    End Sub
+
     Private Shared Sub SaveSettingsRow(fill As Action(Of DataSetUKForms.SettingsRow))
         Dim ta As New SettingsTableAdapter()
         Dim t As New DataSetUKForms.SettingsDataTable()
@@ -78,6 +82,7 @@ Public Class ProgramJobTests
         UKFormsDatabase.FilePath = Nothing
         reg.SetValue("UK_Forms_UseFolder", True)
         reg.SetValue("UK_Forms_Folder", folder)
+        reg.Close()
         Try
             UKForms.ReadDatabaseFolder()
             UKForms.testConnection(True)
@@ -85,8 +90,13 @@ Public Class ProgramJobTests
             Assert.Equal(folder & GlobalData.UKFroms_DbFileName, UKFormsDatabase.FilePath)
             Assert.True(IO.File.Exists(folder & GlobalData.UKFroms_DbFileName))
         Finally
+            ' Under Mono a key closed elsewhere (ReadDatabaseFolder closes its own) can no longer be
+            ' written through another handle of the same key, so each change goes through a handle
+            ' of its own, closed (saved) before the next.
+            reg = Functions.ValitadeRegistry()
             If oldUse Is Nothing Then reg.DeleteValue("UK_Forms_UseFolder", False) Else reg.SetValue("UK_Forms_UseFolder", oldUse)
             If oldFolder Is Nothing Then reg.DeleteValue("UK_Forms_Folder", False) Else reg.SetValue("UK_Forms_Folder", oldFolder)
+            reg.Close()
             GlobalData.UK_Forms_Folder_Use = False
             GlobalData.UK_Forms_Folder = Nothing
             Try

@@ -126,9 +126,6 @@ Partial Class VALVANIXLoadTypesEditor
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList1.Images.SetKeyName(0, "folder")
-        Me.ImageList1.Images.SetKeyName(1, "file")
-        Me.ImageList1.Images.SetKeyName(2, "file_not_visible")
         '
         'Label1
         '

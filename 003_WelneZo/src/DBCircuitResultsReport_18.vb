@@ -1,0 +1,53 @@
+''' <summary>
+''' The schedule of test results of a distribution board (DBCircuitResultsDataSet, table Result):
+''' one row a circuit.
+''' </summary>
+Public Class DBCircuitResultsReport_18
+    Inherits ListReport
+
+    Friend Shared ReadOnly ResultColumns As String(,) = {
+        {"No", "Cct", "35", ""}, {"Description", "Description", "150", ""}, {"TypeWiring", "Wiring", "40", ""},
+        {"ReferenceMethod", "Ref", "35", ""}, {"PointsServed", "Pts", "30", ""}, {"Live", "Live", "35", ""}, {"cpc", "cpc", "35", ""},
+        {"maxTime", "Max t", "35", ""}, {"opd_", "BS (EN)", "55", ""}, {"opd_type", "Type", "35", ""}, {"opd_rating", "In", "35", ""},
+        {"opd_ka", "kA", "30", ""}, {"maxZs", "Max Zs", "45", ""}, {"ring_r1", "r1", "35", ""}, {"ring_rn", "rn", "35", ""}, {"ring_r2", "r2", "35", ""},
+        {"R1R2", "R1+R2", "40", ""}, {"R2", "R2", "35", ""}, {"TestVolts", "V", "35", ""}, {"MOhms_LL", "L-L MΩ", "40", ""}, {"MOhms_LE", "L-E MΩ", "40", ""},
+        {"Polarity", "Pol", "30", ""}, {"Zs", "Zs", "40", ""}, {"RCD_ma", "IΔn", "35", ""}, {"RCD_time_In", "ms", "35", ""},
+        {"RCD_test_operation", "Test", "30", ""}, {"AFDD", "AFDD", "35", ""}, {"RemarksCircuit", "Remarks", "100", ""}}
+
+    Public Sub New()
+        MyBase.New("SCHEDULE OF TEST RESULTS", "Result", ResultColumns, "Color", "HasCalc")
+        Landscape = True
+    End Sub
+End Class
+
+''' <summary>
+''' The schedule of test results with the readings of a second RCD test (5 IΔn).
+''' </summary>
+Public Class DBCircuitResultsReport_18_2RCD
+    Inherits ListReport
+
+    Public Sub New()
+        MyBase.New("SCHEDULE OF TEST RESULTS", "Result", New String(,) {
+            {"No", "Cct", "35", ""}, {"Description", "Description", "150", ""}, {"TypeWiring", "Wiring", "40", ""},
+            {"ReferenceMethod", "Ref", "35", ""}, {"Live", "Live", "35", ""}, {"cpc", "cpc", "35", ""},
+            {"opd_", "BS (EN)", "55", ""}, {"opd_type", "Type", "35", ""}, {"opd_rating", "In", "35", ""}, {"maxZs", "Max Zs", "45", ""},
+            {"ring_r1", "r1", "35", ""}, {"ring_rn", "rn", "35", ""}, {"ring_r2", "r2", "35", ""}, {"R1R2", "R1+R2", "40", ""}, {"R2", "R2", "35", ""},
+            {"MOhms_LL", "L-L MΩ", "40", ""}, {"MOhms_LE", "L-E MΩ", "40", ""}, {"Polarity", "Pol", "30", ""}, {"Zs", "Zs", "40", ""},
+            {"RCD_BSEN", "RCD BS (EN)", "50", ""}, {"RCDtype", "RCD type", "40", ""}, {"RCD_ma", "IΔn", "35", ""},
+            {"RCD_time_In", "ms @IΔn", "40", ""}, {"RCD_time_5In", "ms @5IΔn", "40", ""}, {"RCD_test_operation", "Test", "30", ""},
+            {"RemarksCircuit", "Remarks", "100", ""}}, "Color", "HasCalc")
+        Landscape = True
+    End Sub
+End Class
+
+''' <summary>
+''' Schedule G2 (test results of a distribution board) of the BS 7909 certificate.
+''' </summary>
+Public Class BS7909_G2_Report
+    Inherits ListReport
+
+    Public Sub New()
+        MyBase.New("SCHEDULE G2 - TEST RESULTS", "Result", DBCircuitResultsReport_18.ResultColumns, "Color", "HasCalc")
+        Landscape = True
+    End Sub
+End Class
