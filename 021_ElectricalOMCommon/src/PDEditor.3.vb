@@ -147,7 +147,7 @@ Partial Public Class PDEditor
                     CheckBoxIDMT.Checked = DirectCast(_x, DeviceInXBinder).DeviceFamelyXBinder.DigitalRelayIDMT
                     NumericUpDownRelayCurvesNum.Value = DirectCast(_x, DeviceInXBinder).DeviceFamelyXBinder.DigitalRelayCurveNum
                     NumericUpDownPrimaryCT.Value = DirectCast(_x, DeviceInXBinder).DeviceFamelyXBinder.DigitalRelayInitPrimaryCT
-                    ComboBoxRelayType.SelectedIndex = DirectCast(_x, DeviceInXBinder).RelayType
+                    ComboBoxRelayType.SelectedIndex = DirectCast(_x, DeviceInXBinder).DeviceFamelyXBinder.RelayType
                     ComboBoxMCBCurveType.SelectedItem = DirectCast(_x, DeviceInXBinder).MCBCurveType
                     CheckBoxRCDAdjustable.Checked = DirectCast(_x, DeviceInXBinder).RCDAdjustable
                     TextBoxRCDType.Text = DirectCast(_x, DeviceInXBinder).RCDType

@@ -292,7 +292,6 @@ Partial Class PDEditor
         DataGridViewTextBoxColumnLTType.Width = 250
         Column9.HeaderText = "Rating Multiplier"
         Column9.Name = "Column9"
-        Column11.FlatStyle = System.Windows.Forms.FlatStyle.Popup
         Column11.HeaderText = "Track Pickup"
         Column11.Name = "Column11"
         Column11.Resizable = System.Windows.Forms.DataGridViewTriState.[True]

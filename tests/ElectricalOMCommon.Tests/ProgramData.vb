@@ -35,11 +35,12 @@ Friend Module ProgramData
         If Functions._GlobalData Is Nothing OrElse Functions._GlobalData._MainFormObject Is Nothing Then Functions._GlobalData = New GlobalData(New TestMain)
     End Sub
 
-    ''' <summary>Stands in for the main window: no project is open and its wait form is idle.</summary>
+    ''' <summary>Stands in for the main window: its wait form is idle; no project is open until a test opens one.</summary>
     Public Class TestMain
         Public ReadOnly SplashScreenManager1 As New WaitForm
+        Public Active As Object
         Public Function ActiveMain() As Object
-            Return Nothing
+            Return Active
         End Function
     End Class
 
