@@ -429,7 +429,7 @@ Public Class ArchFlashControl
 
                 ' DC handles index 0 only.
                 If ToolStripComboBoxStandard.SelectedIndex = 0 Then
-                    Arc.StandardDC = ArcCalc.EnumArcFlashStudyStandardDC.Strokes_Method
+                    Arc.StandardDC = ArcCalc.EnumArcFlashStudyStandardDC.Strokes
                     DCMaxPowerMethod.init(Me)
                     PanelStandard.Controls.Add(DCMaxPowerMethod)
 
@@ -1076,7 +1076,7 @@ Public Class ArchFlashControl
 
                 arcrow.Reference &= " (Load End)"
 
-            ElseIf arc.DeviceScope = arc.DeviceScope.Protective_Device Then
+            ElseIf arc.DeviceScope = arc.DeviceScope.CircuitProtection Then
 
                 arcrow.Reference &= " (Protective Device)"
             ElseIf arc.DeviceScope = arc.DeviceScope.MV_Device Then
@@ -1163,7 +1163,7 @@ Public Class ArchFlashControl
             If arc.DC Then
 
                 arcrow.Config = "-"
-                If arc.StandardDC = ArcCalc.EnumArcFlashStudyStandardDC.Strokes_Method Then
+                If arc.StandardDC = ArcCalc.EnumArcFlashStudyStandardDC.Strokes Then
                     arcrow.Standard = "DC Strokes Method"
                 ElseIf arc.Standard = ArcCalc.EnumArcFlashStudyStandard.IEEE_1584_2018 Then
                     arcrow.Standard = "DC Max Power Method"

@@ -3,7 +3,7 @@ Imports DevExpress.XtraEditors
 
 Public Class BTSSelection
 
-    Friend FilterMaterial As BusbarBinder.EnumBusbarMaterial = BusbarBinder.EnumBusbarMaterial.Copper
+    Friend FilterMaterial As BusbarBinder.EnumBusbarMaterial = BusbarBinder.EnumBusbarMaterial.Cu
     Friend RefreshingList As Boolean 'Flag used when the list is just refreshed
     Friend isInit As Boolean = False
     Private underBuild As Boolean 'Flag used when the form is under build and no change event has to be fired
@@ -82,11 +82,11 @@ Public Class BTSSelection
                 Panel2.Visible = True
             Else
                 'E non ho modo di vedere nessun dato allora lo cambio automaticamente... 
-                If RefreshingList = False AndAlso FilterMaterial = BusbarBinder.EnumBusbarMaterial.Copper AndAlso ComboBoxManufacture.SelectedIndex = 1 Then 'Ricerco se canbiare il materiale
+                If RefreshingList = False AndAlso FilterMaterial = BusbarBinder.EnumBusbarMaterial.Cu AndAlso ComboBoxManufacture.SelectedIndex = 1 Then 'Ricerco se canbiare il materiale
                     RaiseEvent ChangeMaterial()
                 ElseIf RefreshingList = False AndAlso Not isGeneric() AndAlso Not isGenericAl() Then 'Ricerco se canbiare il materiale
                     RaiseEvent ChangeMaterial()
-                ElseIf FilterMaterial = BusbarBinder.EnumBusbarMaterial.Aluminium Then 'ricerco se è generico
+                ElseIf FilterMaterial = BusbarBinder.EnumBusbarMaterial.Al Then 'ricerco se è generico
                     ' Setting the index re-enters BuildFamelies through SelectedIndexChanged when
                     ' the index actually changes.
                     ComboBoxManufacture.SelectedIndex = 1

@@ -345,7 +345,7 @@ Partial Public Class CablesScheduleDwg
             vis = False
         End If
         Dim mt = New vdMText(ActiveDoc, txt, New gPoint(_x, _y), height)
-        mt.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.HorLeft
+        mt.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdTextHorLeft
         If vis = False Then mt.Visibility = vdFigure.VisibilityEnum.Invisible
         ' Each row advances 2 × its height downward, so the spacing between rows equals one text
         ' height.

@@ -150,7 +150,7 @@ Partial Public Class CablesScheduleDwg
                 Dim bBox As Box = ActiveDoc.Model.Entities.GetBoundingBox(True, False)
 
                 Dim Text_Watermark As New vdMText(ActiveDoc, main.Reportview1.watermark, bBox.MidPoint,
-                    bBox.Height / 20) With {.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdHTextCenter, .Rotation = Math.PI / 4}
+                    bBox.Height / 20) With {.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdTextHorCenter, .Rotation = Math.PI / 4}
                 Text_Watermark.PenColor.SystemColor = Color.Red
                 Text_Watermark.Update()
                 Text_Watermark.Draw(render)

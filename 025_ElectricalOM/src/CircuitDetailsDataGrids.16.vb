@@ -72,7 +72,7 @@ Partial Public Class CircuitDetailsDataGrids
                             End If
                         ElseIf clickedColumn.ColumnIndex = CircuitDetailsDataGrids.ColCableID Then
                             ' This always sets the ID scheme, whatever the checkbox state.
-                            ele.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.ID
+                            ele.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableID
                             If TypeOf ele Is db Then
                                 CType(ele, db).MatchDeviceAndCablePropertiesForParallel()
                             End If

@@ -43,7 +43,7 @@ Partial Public Class CircuitDetailsDataGrids
                             If objArcCalc IsNot Nothing Then
                                 ' When the first selected row uses IEEE 1584-2018, the selector
                                 ' opens on its first entry.
-                                If objArcCalc.Standard = ArcCalc.EnumArcFlashStudyStandard.enumArcFlashStudyStandard_IEEE_1584_2018 Then
+                                If objArcCalc.Standard = ArcCalc.EnumArcFlashStudyStandard.IEEE_1584_2018 Then
 
                                     f.ComboBoxValue.SelectedIndex = 0
                                 End If

@@ -123,17 +123,17 @@ Public Class ContainmentElementEditor
                 TextBoxCables.Text = 1
             Else
                 If el.type = 1 Then
-                    ComboBoxCoresArrangment.SelectedIndex = ElectricalOMCommon.ContainmentElement.EnumCoresArrangment.Flat_touching
+                    ComboBoxCoresArrangment.SelectedIndex = ElectricalOMCommon.ContainmentElement.EnumCoresArrangment.SingleCoreFlatTouching
                     TextBoxCables.Text = 2
                 Else
                     ' Matching is a case-insensitive substring test and "trefo" is tried first, so
                     ' a description containing both words counts as trefoil.
                     If el.MethodDescription.ToLower.Contains("trefo") Then
-                        ComboBoxCoresArrangment.SelectedIndex = ElectricalOMCommon.ContainmentElement.EnumCoresArrangment.Trefoil
+                        ComboBoxCoresArrangment.SelectedIndex = ElectricalOMCommon.ContainmentElement.EnumCoresArrangment.SingleCoreTrefoil
                     ElseIf el.MethodDescription.ToLower.Contains("space") Then
-                        ComboBoxCoresArrangment.SelectedIndex = ElectricalOMCommon.ContainmentElement.EnumCoresArrangment.Flat_spaced
+                        ComboBoxCoresArrangment.SelectedIndex = ElectricalOMCommon.ContainmentElement.EnumCoresArrangment.SingleCoreFlatSpaced
                     Else
-                        ComboBoxCoresArrangment.SelectedIndex = ElectricalOMCommon.ContainmentElement.EnumCoresArrangment.Flat_touching
+                        ComboBoxCoresArrangment.SelectedIndex = ElectricalOMCommon.ContainmentElement.EnumCoresArrangment.SingleCoreFlatTouching
                     End If
                     TextBoxCables.Text = 4
                 End If

@@ -86,7 +86,7 @@ Public Class ContainmentMan
     ''' </summary>
     Friend Sub onBaseClick(ByVal e As MouseEventArgs, ByRef cancel As Boolean) Handles BaseControl.vdMouseClick
         Dim fig As vdFigure = Nothing
-        fig = Me.ActiveDoc.Model.GetEntityFromPoint(e.Location, Me.ActiveDoc.GlobalRenderProperties.PickSize, False, vdDocument.LockLayerMethodEnum.DisableNone)
+        fig = Me.ActiveDoc.Model.GetEntityFromPoint(e.Location, Me.ActiveDoc.GlobalRenderProperties.PickSize, False, vdDocument.LockLayerMethodEnum.EnableAll)
         If Not fig Is Nothing Then
             If Not fig.XProperties("ID") Is Nothing Then
                 Dim s As String = fig.XProperties("ID")
@@ -101,7 +101,7 @@ Public Class ContainmentMan
     End Sub
     Friend Sub onBaseMove(ByVal e As MouseEventArgs, ByRef cancel As Boolean) Handles BaseControl.vdMouseMove
         Dim fig As vdFigure = Nothing
-        fig = Me.ActiveDoc.Model.GetEntityFromPoint(e.Location, Me.ActiveDoc.GlobalRenderProperties.PickSize, False, vdDocument.LockLayerMethodEnum.DisableNone)
+        fig = Me.ActiveDoc.Model.GetEntityFromPoint(e.Location, Me.ActiveDoc.GlobalRenderProperties.PickSize, False, vdDocument.LockLayerMethodEnum.EnableAll)
         If Not fig Is Nothing AndAlso Not fig.XProperties("ID") Is Nothing Then
             ' Highlight and redraw happen only when the hovered figure changes, not on every mouse
             ' move.
@@ -312,7 +312,7 @@ Public Class ContainmentMan
                                     ' Text height is radius / 1.75, and the divisor grows by 0.5
                                     ' for each character beyond four, so the six-character
                                     ' "E2.3.1" gets radius / 2.75.
-                                    Dim t1 As New vdText(ActiveDoc, Codice, circle.Center, circle.Radius / (1.75 + If(Codice.Length > 4, (Codice.Length - 4) * 0.5, 0)), MiviTro.Professional.Constants.VdConstHorJust.vdTextHorJustCenter, MiviTro.Professional.Constants.VdConstVerJust.vdTextVerJustCenter, ActiveDoc.TextStyles(0))
+                                    Dim t1 As New vdText(ActiveDoc, Codice, circle.Center, circle.Radius / (1.75 + If(Codice.Length > 4, (Codice.Length - 4) * 0.5, 0)), MiviTro.Professional.Constants.VdConstHorJust.VdTextHorCenter, MiviTro.Professional.Constants.VdConstVerJust.VdTextVerCen, ActiveDoc.TextStyles(0))
                                     ActiveDoc.Model.Entities.Add(t1)
                                     circle.HatchProperties = New vdHatchProperties(MiviTro.Professional.Constants.VdConstFill.VdFillModeSolid)
                                     circle.HatchProperties.Solid2dTransparency = 0
@@ -346,7 +346,7 @@ Public Class ContainmentMan
                             Dim clide As New vdLine(ActiveDoc, New gPoint(StartX, StartY), New gPoint(StartX, StartY + 10))
                             clide.XProperties("ID") = CE.ID
                             clide.PenWidth = 1
-                            Dim tRiser As New vdText(ActiveDoc, CE.Name, New gPoint(StartX, 25), 5, MiviTro.Professional.Constants.VdConstHorJust.vdTextHorJustCenter, MiviTro.Professional.Constants.VdConstVerJust.vdTextVerJustCenter, ActiveDoc.TextStyles(0))
+                            Dim tRiser As New vdText(ActiveDoc, CE.Name, New gPoint(StartX, 25), 5, MiviTro.Professional.Constants.VdConstHorJust.VdTextHorCenter, MiviTro.Professional.Constants.VdConstVerJust.VdTextVerCen, ActiveDoc.TextStyles(0))
                             tRiser.XProperties("ID") = CE.ID
                             ActiveDoc.Model.Entities.Add(tRiser)
                             ' The label is kept on the line so the loop after the elements can
@@ -415,7 +415,7 @@ Public Class ContainmentMan
                     ' of 5.
                     txt.InsertionPoint = New gPoint(line1.BoundingBox.MidPoint.x, StartY + Math.Min(-2, -(StartX - OrigStartX) / 30))
                     txt.Height = Math.Max(2, (StartX - OrigStartX) / 40)
-                    txt.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.vdTextHorJustCenter
+                    txt.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdTextHorCenter
                     ' Sections are laid out two per row. The first in a row places the next one 30
                     ' to the right of its outline; the second starts a new row below, 40 under
                     ' this section's height.
@@ -504,7 +504,7 @@ Public Class ContainmentMan
         ' Names come from the current count, so after a removal a new name can repeat an existing
         ' one.
         cs.Name = "C" & Me.TreeView1.Nodes.Count + 1
-        cs.Type = ContainmentSystem.EnumContainmentSystemType.CableTray
+        cs.Type = ContainmentSystem.EnumContainmentSystemType.Tray
         cs.ID = Functions.getGUID(False)
         Dim sec As New ContainmentSection
         sec.Name = "S1"

@@ -101,7 +101,7 @@ Friend Module CumulativeInrushCheck
         Dim parts As List(Of InrushContribution) = CumulativeInrushParts(root, kinds, Nothing, skipped, True, Nothing)
         ' The running currents of loads skipped as not yet started are summed and passed to the
         ' steps separately from the parts that start.
-        Dim notStartedRunning As Double = skipped.Where(Function(p) p.Skipped = InrushSkipReason.NotStartedRunning).Sum(Function(p) p.Running)
+        Dim notStartedRunning As Double = skipped.Where(Function(p) p.Skipped = InrushSkipReason.NotStarted).Sum(Function(p) p.Running)
         Dim fsw As Integer = If(feeder Is Nothing, 0, feeder.ParallelSwitches)
         Dim isw As Integer = If(incomer Is Nothing, 0, incomer.ParallelSwitches)
         Dim limit As Double = InrushOutputLimit(root)
@@ -178,8 +178,8 @@ Friend Module CumulativeInrushCheck
                     ' Only the not-started-running reason is switched by the stage. Any other skip
                     ' reason is left as it is.
                     If st < 1 AndAlso p.Skipped = InrushSkipReason.None Then
-                        p.Skipped = InrushSkipReason.NotStartedRunning
-                    ElseIf st >= 1 AndAlso p.Skipped = InrushSkipReason.NotStartedRunning Then
+                        p.Skipped = InrushSkipReason.NotStarted
+                    ElseIf st >= 1 AndAlso p.Skipped = InrushSkipReason.NotStarted Then
                         p.Skipped = InrushSkipReason.None
                     End If
                 End If
@@ -199,7 +199,7 @@ Friend Module CumulativeInrushCheck
         Dim kept As New List(Of InrushContribution)
         Dim parts = CumulativeInrushParts(root, kinds, pending, kept, forCalc, decay)
         If Not skipped Is Nothing Then skipped.AddRange(kept)
-        Dim notStartedRunning As Double = kept.Where(Function(p) p.Skipped = InrushSkipReason.NotStartedRunning).Sum(Function(p) p.Running)
+        Dim notStartedRunning As Double = kept.Where(Function(p) p.Skipped = InrushSkipReason.NotStarted).Sum(Function(p) p.Running)
         Return db.getInrushSteps(parts, notStartedRunning, boardIb, True)
     End Function
 

@@ -164,10 +164,10 @@ Public Class CumulativeInrushPanel
         ' empty until RefreshList runs.
         _filling = True
         CheckBoxCheck.Checked = enabled
-        CheckBoxTransformers.Checked = CBool(kinds And db.EnumInrushKinds.Transformer)
-        CheckBoxMotors.Checked = CBool(kinds And db.EnumInrushKinds.Motor)
+        CheckBoxTransformers.Checked = CBool(kinds And db.EnumInrushKinds.Transformers)
+        CheckBoxMotors.Checked = CBool(kinds And db.EnumInrushKinds.Motors)
         CheckBoxLighting.Checked = CBool(kinds And db.EnumInrushKinds.Lighting)
-        CheckBoxOtherLoads.Checked = CBool(kinds And db.EnumInrushKinds.Other)
+        CheckBoxOtherLoads.Checked = CBool(kinds And db.EnumInrushKinds.OtherLoads)
         CheckBoxDecay.Checked = decay
         ' The decay option applies to transformers only, so it is usable only while transformers
         ' are ticked.
@@ -195,16 +195,16 @@ Public Class CumulativeInrushPanel
         ' The kinds start empty, so with no box ticked the check counts no kind.
         Dim sk As db.EnumInrushKinds = CType(0, db.EnumInrushKinds)
         If CheckBoxTransformers.Checked Then
-            sk = sk Or db.EnumInrushKinds.Transformer
+            sk = sk Or db.EnumInrushKinds.Transformers
         End If
         If CheckBoxMotors.Checked Then
-            sk = sk Or db.EnumInrushKinds.Motor
+            sk = sk Or db.EnumInrushKinds.Motors
         End If
         If CheckBoxLighting.Checked Then
             sk = sk Or db.EnumInrushKinds.Lighting
         End If
         If CheckBoxOtherLoads.Checked Then
-            sk = sk Or db.EnumInrushKinds.Other
+            sk = sk Or db.EnumInrushKinds.OtherLoads
         End If
         Return sk
     End Function
@@ -216,9 +216,9 @@ Public Class CumulativeInrushPanel
             Return "UPS"
         End If
         Select Case p.Kind
-            Case db.EnumInrushKinds.Transformer
+            Case db.EnumInrushKinds.Transformers
                 Return If(en, "Transformer", "Μετασχηματιστής")
-            Case db.EnumInrushKinds.Motor
+            Case db.EnumInrushKinds.Motors
                 Return If(en, "Motor", "Κινητήρας")
             Case db.EnumInrushKinds.Lighting
                 Return If(en, "Lighting", "Φωτισμός")
@@ -237,13 +237,13 @@ Public Class CumulativeInrushPanel
     Friend Shared Function skipText(r As InrushSkipReason) As String
         Dim en As Boolean = lang = "_en"
         Select Case r
-            Case InrushSkipReason.ElementTypeNotTicked
+            Case InrushSkipReason.NotIncluded
                 Return If(en, "Kind not ticked", "Το είδος δεν επιλέχθηκε")
-            Case InrushSkipReason.TransformerDetailsNotUsed
+            Case InrushSkipReason.NoDetails
                 Return If(en, "Transformer details not used", "Δεν χρησιμοποιούνται τα στοιχεία του μ/σ")
-            Case InrushSkipReason.InrushLimited
+            Case InrushSkipReason.Limiter
                 Return If(en, "Inrush current limiter", "Περιοριστής ρεύματος εκκίνησης")
-            Case InrushSkipReason.Inverter
+            Case InrushSkipReason.RectifierInverter
                 Return If(en, "Rectifier / inverter", "Ανορθωτής / αντιστροφέας")
             Case InrushSkipReason.NoInrushSet
                 Return If(en, "No inrush set", "Δεν ορίστηκε ρεύμα εκκίνησης")

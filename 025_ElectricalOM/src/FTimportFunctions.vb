@@ -828,9 +828,9 @@ Module FTimportFunctions
         ' UNOTsuppliedEtruck.
         If x.Element("MeansOfEarthing") IsNot Nothing Then
             If x.Element("MeansOfEarthing").Value = "3" Then
-                eic.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.USuppliedEtruck
+                eic.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DistributorsFacility
             Else
-                eic.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.UNOTsuppliedEtruck
+                eic.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthingElectrode
             End If
         End If
         SetStingXValue(eic.P2_EarthElectrodeType, x.Element("EarthElectrodeType"))
@@ -964,9 +964,9 @@ Module FTimportFunctions
         eic.SupplySettings.P2_SupplyPolarity = TickSymbol()
         If x.Element("MeansOfEarthing") IsNot Nothing Then
             If x.Element("MeansOfEarthing").Value = "3" Then
-                eic.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.USuppliedEtruck
+                eic.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.DistributorsFacility
             Else
-                eic.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.UNOTsuppliedEtruck
+                eic.P2_Particulars_MeansOfEarthing = CertificateBase.MeansOfEarthing.EarthingElectrode
             End If
         End If
         SetStingXValue(eic.P2_EarthElectrodeType, x.Element("EarthElectrodeType"))

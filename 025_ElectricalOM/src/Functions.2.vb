@@ -366,7 +366,7 @@ Partial Module Functions
         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Element Then
             If CType(element, element).type = 1 Then
                 ' Socket/cooker final circuits always get 0.4 s, whatever their protection.
-                If CType(element, element).TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Socket_outlets_Cooker Then 'socket/cooker
+                If CType(element, element).TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.CookingApplianceWithSocket Then 'socket/cooker
                     Return 0.4
                 ElseIf CType(element, element).use_rcd Then
                     ' IDn_RCD between 10 and 30 inclusive gives 0.4 s; 100 gives the 5 s default.

@@ -84,7 +84,7 @@ Partial Module Functions
                     Return 0.5
                 Else
                     If copper = False Then Return 16 ' Not use 4mm2 for Aluminum
-                    If typeElement IsNot Nothing AndAlso (typeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.ev_charger_ac OrElse typeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.ev_charger_dc) Then
+                    If typeElement IsNot Nothing AndAlso (typeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.EVPoint OrElse typeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.EVPoint) Then
                         Return 2.5
                     Else
                         Return 1
@@ -438,7 +438,7 @@ Partial Module Functions
         ' GI takes priority over insulation, and any insulation other than XLPE falls back to the
         ' PVC table.
         Dim CPCSeparateRX2 As String = "PVC"
-        If CPC_ELEMENT = ElectricalOMCommon.element.CPC_Element.GI_CPC Then
+        If CPC_ELEMENT = ElectricalOMCommon.element.CPC_Element.GI Then
             CPCSeparateRX2 = "GI"
         ElseIf CPC_Insulation = ElectricalOMCommon.element.CPC_Insulation.XLPE Then
             CPCSeparateRX2 = "XLPE"
@@ -452,7 +452,7 @@ Partial Module Functions
         ' Each row holds three R,X pairs, so index is 0, 2 or 4. GI always takes the second pair
         ' whatever the config. s120_2 also takes the second pair, s200_2 takes the third, and
         ' every other config takes the first.
-        If CPC_ELEMENT = ElectricalOMCommon.element.CPC_Element.GI_CPC OrElse config = ElectricalOMCommon.element.CPCConfigEnum.s120_2 Then
+        If CPC_ELEMENT = ElectricalOMCommon.element.CPC_Element.GI OrElse config = ElectricalOMCommon.element.CPCConfigEnum.s120_2 Then
             index = 2
         ElseIf config = ElectricalOMCommon.element.CPCConfigEnum.s200_2 Then
             index = 4

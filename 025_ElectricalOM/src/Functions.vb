@@ -99,25 +99,25 @@ Partial Module Functions
                     Else
                         Return My.Resources.ARMOUR_ECC_3PH
                     End If
-                ElseIf type = CPCType.SEPARATE_PVC Then
+                ElseIf type = CPCType.Separate Then
                     If ph = 1 Then
                         Return My.Resources.separate_general
                     Else
                         Return My.Resources.separate_single_core_3ph
                     End If
-                ElseIf type = CPCType.SEPARATE_MULTICORE_PVC Then
+                ElseIf type = CPCType.Multi_Separate Then
                     If ph = 1 Then
                         Return My.Resources.multi_separate_1ph
                     Else
                         Return My.Resources.multi_separate
                     End If
-                ElseIf type = CPCType.INTEGRAL_MULTICORE_A_PVC Then
+                ElseIf type = CPCType.Multi_Integral_Separate Then
                     If ph = 1 Then
                         Return My.Resources.integral_separate_1ph
                     Else
                         Return My.Resources.integral_separate_3ph
                     End If
-                ElseIf type = CPCType.INTEGRAL_MULTICORE_PVC Then
+                ElseIf type = CPCType.Multi_Integral Then
                     If ph = 1 Then
                         Return My.Resources.multi_integral_1ph
                     Else
@@ -129,19 +129,19 @@ Partial Module Functions
                     Else
                         Return My.Resources.armour
                     End If
-                ElseIf type = CPCType.SCREEN Then
+                ElseIf type = CPCType.Armour_separate_only Then
                     If ph = 1 Then
                         Return My.Resources.armour_separate_only_1ph
                     Else
                         Return My.Resources.armour_separate_only
                     End If
-                ElseIf type = CPCType.SCREEN_A Then
+                ElseIf type = CPCType.Armour_integral_only Then
                     If ph = 1 Then
                         Return My.Resources.armour_integral_only_1ph
                     Else
                         Return My.Resources.armour_integral_only
                     End If
-                ElseIf type = CPCType.SCREEN_SEPARATE Then
+                ElseIf type = CPCType.Armour_and_separate Then
                     If ph = 1 Then
                         Return My.Resources.armour_and_separate_1ph
                     Else
@@ -155,9 +155,9 @@ Partial Module Functions
                     End If
                 ElseIf type = CPCType.SHEATH Then
                     Return My.Resources.sheath_only2
-                ElseIf type = CPCType.SHEATH_SEPARATE Then
+                ElseIf type = CPCType.Sheath_separate_only Then
                     Return My.Resources.sheath_separate_only
-                ElseIf type = CPCType.SHEATH_INTEGRAL Then
+                ElseIf type = CPCType.Sheath_integral_only Then
                     Return My.Resources.sheath_integral_only2
                 ElseIf type = CPCType.SHEATH_AND_SEPARATE Then
                     Return My.Resources.sheath_separate
@@ -169,13 +169,13 @@ Partial Module Functions
                     Return My.Resources.armour_single_separate_only
                 ElseIf type = CPCType.ARMOUR_SINGLE_AND_SEPARATE Then
                     Return My.Resources.armour_single_and_separate
-                ElseIf type = CPCType.INTEGRAL_TWIN_PVC Then
+                ElseIf type = CPCType.Twin_integral Then
                     Return My.Resources.twin_integral_only
-                ElseIf type = CPCType.SEPARATE_TWIN_PVC Then
+                ElseIf type = CPCType.Twin_separate_only Then
                     Return My.Resources.twin_separate_only
-                ElseIf type = CPCType.INTEGRAL_AND_SEPARATE_TWIN_PVC Then
+                ElseIf type = CPCType.Twin_integral_and_separate Then
                     Return My.Resources.twin_integral_separate
-                ElseIf type = CPCType.NA Then
+                ElseIf type = CPCType.Notset Then
                     Return My.Resources.separate_general
                 ElseIf type = CPCType.CONDUIT Then
                     ' Conduit and trunking diagrams come from geCPCImages by string key, not from
@@ -189,19 +189,19 @@ Partial Module Functions
                     Return geCPCImages("TRUNKINGSEPARATE")
                 ElseIf type = CPCType.ET_SEPARATE_PVC Then
                     Return My.Resources.separate_general
-                ElseIf type = CPCType.BUSBAR_SEPARATE Then
+                ElseIf type = CPCType.BusbarCase Then
                     If ph = 1 Then
                         Return My.Resources.busbar_1ph
                     Else
                         Return My.Resources.busbar_3ph
                     End If
-                ElseIf type = CPCType.BUSBAR_INTEGRAL Then
+                ElseIf type = CPCType.BusbarIn Then
                     If ph = 1 Then
                         Return My.Resources.busbarIn_1ph
                     Else
                         Return My.Resources.busbarIn_3ph
                     End If
-                ElseIf type = CPCType.BUSBAR_INTEGRAL_AND_CASING Then
+                ElseIf type = CPCType.BusbarCaseAndIn Then
                     If ph = 1 Then
                         Return My.Resources.busbarCaseAndIn_1ph
                     Else
@@ -225,17 +225,17 @@ Partial Module Functions
                     Else
                         Return My.Resources.screen_separate_only_3ph
                     End If
-                ElseIf type = CPCType.INTEGRAL_TWIN_PVC_ET Then
+                ElseIf type = CPCType.ET_Twin_integral Then
                     Return My.Resources.et_twin_integral_only
-                ElseIf type = CPCType.SEPARATE_TWIN_PVC_ET Then
+                ElseIf type = CPCType.ET_Twin_separate_only Then
                     Return My.Resources.et_twin_separate_only
-                ElseIf type = CPCType.INTEGRAL_AND_SEPARATE_TWIN_PVC_ET Then
+                ElseIf type = CPCType.ET_Twin_integral_and_separate Then
                     Return My.Resources.et_twin_integral_separate
-                ElseIf type = CPCType.MULTICORE_CONCENTRIC Then
+                ElseIf type = CPCType.MultiCore_Split_Concentric Then
                     Return My.Resources.concentric_multi
-                ElseIf type = CPCType.SINGLECORE_CONCENTRIC Then
+                ElseIf type = CPCType.SingleCore_Split_Concentric Then
                     Return My.Resources.concentric_single
-                ElseIf type = CPCType.ARMOUR_ARMOUR_CORE_SEPARATE Then
+                ElseIf type = CPCType.Armour_and_integral_and_separate Then
                     If ph = 1 Then
                         Return My.Resources.ARMOUR_ARMOUR_CORE_SEPARATE_1PH
                     Else

@@ -221,9 +221,9 @@ Public Class InrushStepsForm
                 it.SubItems.Add(Math.Round(c.Running, 2).ToString)
                 ' A circuit whose reason is Ατομο is shown as Τιποτά, so it is neither greyed nor
                 ' given a reason.
-                Dim sk As InrushSkipReason = If(c.Skipped = InrushSkipReason.Ατομο, InrushSkipReason.Τιποτά, c.Skipped)
+                Dim sk As InrushSkipReason = If(c.Skipped = InrushSkipReason.Ατομο, InrushSkipReason.None, c.Skipped)
                 it.SubItems.Add(CumulativeInrushPanel.skipText(sk))
-                If sk <> InrushSkipReason.Τιποτά Then it.ForeColor = Drawing.SystemColors.GrayText
+                If sk <> InrushSkipReason.None Then it.ForeColor = Drawing.SystemColors.GrayText
                 ListViewCircuits.Items.Add(it)
                 it.Selected = sel.Contains(c.Node)
             Next

@@ -91,7 +91,7 @@ Public Class LoadDensitySummaryPerFloorLevel
                     row2(0) = LoadDensityRow.Name
                     ' Unit-based rows fill Units and show "-" for Area; other methods show area
                     ' with an m² suffix.
-                    If LoadDensityRow.DensityMethod = ElectricalOMCommon.SpaceRow.EnumDensityMethod.Units Then
+                    If LoadDensityRow.DensityMethod = ElectricalOMCommon.SpaceRow.EnumDensityMethod.Unit Then
                         row2(2) = LoadDensityRow.AreaOrUnits
                         row2(1) = "-"
                     Else
@@ -113,7 +113,7 @@ Public Class LoadDensitySummaryPerFloorLevel
                     row2(DataGridView.ColumnCount - 2) = LoadDensityRow.pf
                     row2(DataGridView.ColumnCount - 3) = Math.Round(LoadDensityRow.W / 1000, 2)
                     row2(DataGridView.ColumnCount - 4) = LoadDensityRow.Diversity
-                    If LoadDensityRow.DensityMethod = ElectricalOMCommon.SpaceRow.EnumDensityMethod.SquareMeter Then
+                    If LoadDensityRow.DensityMethod = ElectricalOMCommon.SpaceRow.EnumDensityMethod.WattPerM2 Then
                         row2(DataGridView.ColumnCount - 5) = LoadDensityRow.Density
                     Else
                         row2(DataGridView.ColumnCount - 5) = "-"

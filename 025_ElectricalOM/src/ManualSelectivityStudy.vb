@@ -141,7 +141,7 @@ Public Class ManualSelectivityStudy
             frm.Preview = Function(std, dry, starOverride, fFrequency) _manualDamagePreview(tx, curve, std, dry, starOverride, fFrequency)
             If frm.ShowDialog(Me) <> DialogResult.OK Then Return
             tx.DamageStandard = CType(frm.Standard, TransformerDamageCurve.EnumStandard)
-            tx.Insulation = If(frm.Dry = 2, TransformerDamageCurve.EnumInsulation.Dry, TransformerDamageCurve.EnumInsulation.Oil)
+            tx.Insulation = If(frm.Dry = 2, TransformerDamageCurve.EnumInsulation.Dry, TransformerDamageCurve.EnumInsulation.Liquid)
             tx.PrimaryWinding = If(frm.PrimaryStar, TransformerDamageCurve.EnumWinding.Star, TransformerDamageCurve.EnumWinding.Delta)
             tx.FaultFrequency = CType(frm.Frequency, TransformerDamageCurve.EnumFrequency)
         End Using
@@ -839,21 +839,21 @@ Public Class ManualSelectivityStudy
         If _ProjectData.SelectivityStudies Is Nothing Then _ProjectData.SelectivityStudies = New List(Of SelectivityStudy)
         ' The number comes from the count; for example, 2 existing studies give "Selectivity Study
         ' 3". Selecting the new entry populates the list.
-        _ProjectData.SelectivityStudies.Add(SelectivityStudy.getDefault("Selectivity Study " & _ProjectData.SelectivityStudies.Count + 1, SelectivityItemGrid.EnumGridType.HV))
+        _ProjectData.SelectivityStudies.Add(SelectivityStudy.getDefault("Selectivity Study " & _ProjectData.SelectivityStudies.Count + 1, SelectivityItemGrid.EnumGridType.HVGrid))
         ToolStripComboBoxActiveStudy.Items.Add(_ProjectData.SelectivityStudies(_ProjectData.SelectivityStudies.Count - 1))
         ToolStripComboBoxActiveStudy.SelectedIndex = ToolStripComboBoxActiveStudy.Items.Count - 1
     End Sub
 
     Private Sub LVGeneratorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LVGeneratorToolStripMenuItem.Click
         If _ProjectData.SelectivityStudies Is Nothing Then _ProjectData.SelectivityStudies = New List(Of SelectivityStudy)
-        _ProjectData.SelectivityStudies.Add(SelectivityStudy.getDefault("Selectivity Study " & _ProjectData.SelectivityStudies.Count + 1, SelectivityItemGrid.EnumGridType.LVGen))
+        _ProjectData.SelectivityStudies.Add(SelectivityStudy.getDefault("Selectivity Study " & _ProjectData.SelectivityStudies.Count + 1, SelectivityItemGrid.EnumGridType.LVGenerator))
         ToolStripComboBoxActiveStudy.Items.Add(_ProjectData.SelectivityStudies(_ProjectData.SelectivityStudies.Count - 1))
         ToolStripComboBoxActiveStudy.SelectedIndex = ToolStripComboBoxActiveStudy.Items.Count - 1
     End Sub
 
     Private Sub LVSupplyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LVSupplyToolStripMenuItem.Click
         If _ProjectData.SelectivityStudies Is Nothing Then _ProjectData.SelectivityStudies = New List(Of SelectivityStudy)
-        _ProjectData.SelectivityStudies.Add(SelectivityStudy.getDefault("Selectivity Study " & _ProjectData.SelectivityStudies.Count + 1, SelectivityItemGrid.EnumGridType.LVTx))
+        _ProjectData.SelectivityStudies.Add(SelectivityStudy.getDefault("Selectivity Study " & _ProjectData.SelectivityStudies.Count + 1, SelectivityItemGrid.EnumGridType.LVSupply))
         ToolStripComboBoxActiveStudy.Items.Add(_ProjectData.SelectivityStudies(_ProjectData.SelectivityStudies.Count - 1))
         ToolStripComboBoxActiveStudy.SelectedIndex = ToolStripComboBoxActiveStudy.Items.Count - 1
     End Sub
@@ -886,19 +886,19 @@ Public Class ManualSelectivityStudy
 
             If supply IsNot Nothing Then
                 If supply.VELROTEC_supply_method_index = 5 Then
-                    grid = SelectivityItemGrid.getDefault(SelectivityItemGrid.EnumGridType.LVGen)
+                    grid = SelectivityItemGrid.getDefault(SelectivityItemGrid.EnumGridType.LVGenerator)
                     grid.Voltage = If(supply.type = 1, supply.VoltsPhase, supply.get3phVFrom1phV)
                     ' kVA to MVA; for example, 630 kVA gives 0.63 MVA.
                     grid.MVA = supply.TransformerKVA / 1000
                     grid.Description = supply.Text
                 ElseIf supply.VELROTEC_supply_method_index = 3 Then
-                    grid = SelectivityItemGrid.getDefault(SelectivityItemGrid.EnumGridType.LVTx)
+                    grid = SelectivityItemGrid.getDefault(SelectivityItemGrid.EnumGridType.LVSupply)
                     grid.Voltage = If(supply.type = 1, supply.VoltsPhase, supply.get3phVFrom1phV)
                     grid.MVA = supply.TransformerKVA / 1000
                     grid.Description = supply.Text
                 Else
-                    If grid.GridType <> SelectivityItemGrid.EnumGridType.HV Then
-                        grid = SelectivityItemGrid.getDefault(SelectivityItemGrid.EnumGridType.HV)
+                    If grid.GridType <> SelectivityItemGrid.EnumGridType.HVGrid Then
+                        grid = SelectivityItemGrid.getDefault(SelectivityItemGrid.EnumGridType.HVGrid)
                     End If
 
                     grid.MVA = supply.PrimaryMVA
@@ -983,7 +983,7 @@ Public Class ManualSelectivityStudy
                     ' Matched on the exact motor-type text; an unmatched text leaves the type as
                     ' STDLoad.
                     If e._MotorType = "Direct On Line" Then
-                        load.Type = FinalCircuits.FinalCircuitType.EnumMotorTypes.DOL
+                        load.Type = FinalCircuits.FinalCircuitType.EnumMotorTypes.DirectOnLine
                     ElseIf e._MotorType = "Soft Start" Then
                         load.Type = FinalCircuits.FinalCircuitType.EnumMotorTypes.SoftStart
                     ElseIf e._MotorType = "Auto Transformer" Then

@@ -418,7 +418,7 @@ Public Module MobileEOMFunctions
                 Dim main As main = Functions._MainForm.ActiveMain
                 If main.UKForms IsNot Nothing AndAlso main.UKForms.ActiveCertificateForm IsNot Nothing Then
                     cert = main.UKForms.ActiveCertificateForm.c
-                    If cert.Type = CertificateBase.EnumCertificateType.EIC OrElse cert.Type = CertificateBase.EnumCertificateType.EICR Then
+                    If cert.Type = CertificateBase.EnumCertificateType.ElectricalInstallation OrElse cert.Type = CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport Then
                         ExportResultsResultFromOpened = MessageBox.Show("Export test results from the active/opened certificate?" & vbCrLf & vbCrLf & "If No, then the latest submitted test results will be exported", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If ExportResultsResultFromOpened = DialogResult.Yes AndAlso cert.IsEICR() Then
                             ExportObservationsFromOpened = MessageBox.Show("Export observations and limitations from the active/opened certificate?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question)

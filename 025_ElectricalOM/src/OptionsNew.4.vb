@@ -78,29 +78,29 @@ Partial Class OptionsNew
                 ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.Custom
             End If
         Else
-            ' With no selection the result is BS7671_18th_A2, even when Allow18th is off.
+            ' With no selection the result is _18th2026, even when Allow18th is off.
             If ComboBoxRegulation.SelectedIndex < 0 Then
-                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.BS7671_18th_A2
+                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation._18th2026
             ElseIf ComboBoxRegulation.SelectedIndex = 0 Then
-                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.AS_3000
+                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation._16th
             ElseIf ComboBoxRegulation.SelectedIndex = 1 Then
-                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.BS7671
+                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation._17th
             ElseIf ComboBoxRegulation.SelectedIndex = 2 Then
-                ' Indexes 2 and 3 need Allow18th. Without it they fall back to BS7671, the same
+                ' Indexes 2 and 3 need Allow18th. Without it they fall back to _17th, the same
                 ' result as index 1.
                 If ElectricalOMCommon.GlobalData.Allow18th Then
-                    ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.BS7671_18th
+                    ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation._18th
                 Else
-                    ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.BS7671
+                    ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation._17th
                 End If
             ElseIf ComboBoxRegulation.SelectedIndex = 3 Then
                 If ElectricalOMCommon.GlobalData.Allow18th Then
-                    ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.BS7671_18th_A2
+                    ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation._18th2026
                 Else
-                    ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.BS7671
+                    ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation._17th
                 End If
             Else
-                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.BS7671
+                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation._17th
             End If
         End If
 
@@ -112,9 +112,9 @@ Partial Class OptionsNew
     ''' </summary>
     Function LocalRegME() As Boolean
         Dim result As Boolean = False
-        If LocalReg() = ElectricalOMCommon.GlobalData.EnumLocalReg.Dubai Then
+        If LocalReg() = ElectricalOMCommon.GlobalData.EnumLocalReg.VALVANIX Then
             result = True
-        ElseIf LocalReg() = ElectricalOMCommon.GlobalData.EnumLocalReg.AbuDhabi Then
+        ElseIf LocalReg() = ElectricalOMCommon.GlobalData.EnumLocalReg.ADDC Then
             result = True
         Else
             result = False
@@ -129,17 +129,17 @@ Partial Class OptionsNew
     ''' </summary>
     Function LocalReg() As ElectricalOMCommon.GlobalData.EnumLocalReg
         If False Then
-            ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.Na
+            ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.None
         ElseIf Me.main.HasMiddleEast AndAlso ComboBoxCoreReg.SelectedIndex <= 0 AndAlso CheckBoxUseLocalRequlations.Checked AndAlso ComboBoxLocalRequlations.SelectedIndex >= 0 Then
             If ComboBoxLocalRequlations.SelectedIndex = 0 Then
-                ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.Dubai
+                ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.VALVANIX
             ElseIf ComboBoxLocalRequlations.SelectedIndex = 1 Then
-                ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.AbuDhabi
+                ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.ADDC
             Else
-                ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.Na
+                ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.None
             End If
         Else
-            ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.Na
+            ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.None
         End If
         Return ElectricalOMCommon.GlobalData.LocalReg
     End Function

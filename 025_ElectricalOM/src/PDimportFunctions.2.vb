@@ -459,25 +459,25 @@ Partial Module PDimportFunctions
             If check Then
                 dvctegory = "Street Lighting"
             End If
-        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.HP Then
+        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.HeatingAndPower Then
             dvctegory = "Heating and Power"
-        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.Cooker Then
+        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.CookingAppliance Then
             dvctegory = "Cooking appliance"
-        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.SocketCooker Then
+        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.CookingApplianceWithSocket Then
             dvctegory = "Cooking appliance with socket"
-        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lift_Motors Then
+        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.LiftMotors Then
             dvctegory = "Motors"
             ' check selects lift motors instead of general motors.
             If check Then
                 dvctegory = "Lift Motors"
             End If
-        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.Instantaneous_water_heaters Then
+        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.WaterHeatersInstantaneous Then
             dvctegory = "Instantaneous water heaters"
-        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.Thermostatically_controlled_water_heaters Then
+        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.WaterHeatersThermostaticallyControlled Then
             dvctegory = "Thermostatically controlled water heaters"
-        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.Floor_warming_installations Then
+        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.FloorWarmingInstallations Then
             dvctegory = "Floor warming installations"
-        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.Storage_space_heaters Then
+        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.StorageSpaceHeaters Then
             dvctegory = "Storage space heaters"
         ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.General Then
             dvctegory = "General"

@@ -17,7 +17,7 @@ Partial Module PDimportFunctions
 
             ' Motors and public lighting get a second list keyed True, so special cases can be
             ' counted apart from ordinary ones.
-            If ee = EnumDiversityCategories.EnumDiversity_Motors Or ee = EnumDiversityCategories.EnumDiversity_Public_Lighting Then
+            If ee = EnumDiversityCategories.Motors Or ee = EnumDiversityCategories.EnumDiversity_Public_Lighting Then
                 kp = New KeyValuePair(Of ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories, Boolean)(ee, True)
                 eltLists.Add(kp, New List(Of element))
             End If
@@ -31,7 +31,7 @@ Partial Module PDimportFunctions
                     Dim ok As Boolean = (elt.TypeElement.DiversityCategory = kp.Key)
                     If ok Then
                         ' étape importante pour certaines natures il faut ajouter une condition si l'abonnées ne veut pas compter dans le foisonnement
-                        If kp.Key = EnumDiversityCategories.EnumDiversity_Motors Then
+                        If kp.Key = EnumDiversityCategories.Motors Then
                             If elt.MotorUseType = element.EnumMotorUseType.GroupOfSpecificMotors Then
                                 If kp.Value = False Then
                                     ok = False

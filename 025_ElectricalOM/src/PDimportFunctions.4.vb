@@ -431,7 +431,7 @@ Partial Module PDimportFunctions
                                             Dim copied_settings = ElectricalOMCommon.DeviceIn.CopySettings(info_info, info_info.Settings)
                                             For Each single_setting In copied_settings
                                                 For Each set_type In single_setting.Settings
-                                                    If (set_type.SettingType = DeviceIn.DeviceSetting.SettingTypes.Current) Then
+                                                    If (set_type.SettingType = DeviceIn.DeviceSetting.SettingTypes.LC) Then
                                                         For Each p In set_type.SettingValues
                                                             Dim nn As Double = p
                                                             ' This picks the first Current value, in list order,
@@ -499,7 +499,7 @@ Partial Module PDimportFunctions
                                                                 set_type.SelectedSettingIndex = set_type.SettingValues.IndexOf(upperClosest)
                                                             End If
                                                         End If
-                                                    ElseIf (set_type.SettingType = DeviceIn.DeviceSetting.SettingTypes.Isd) Then
+                                                    ElseIf (set_type.SettingType = DeviceIn.DeviceSetting.SettingTypes.SC) Then
                                                         Dim DEV_Isd_details As String = Nothing
                                                         If (my_el._pf_xel_pd_im IsNot Nothing) Then
                                                             Dim _DeviceInstance As XElement = my_el._pf_xel_pd_im.Element("DeviceInstance")
@@ -563,7 +563,7 @@ Partial Module PDimportFunctions
                                                                 End If
                                                             Next
                                                         End If
-                                                    ElseIf (set_type.SettingType = DeviceIn.DeviceSetting.SettingTypes.TR) Then
+                                                    ElseIf (set_type.SettingType = DeviceIn.DeviceSetting.SettingTypes.LT) Then
                                                         Dim DEV_curve_details As String = Nothing
                                                         ' This is declared outside the If so the gradient
                                                         ' search below can reuse it. It is always non-null
@@ -1185,7 +1185,7 @@ skipp:
                                     used_items.Add(Xel)
                                     For Each ch In Xel.DeviceSettings
                                         For Each t In ch.Settings
-                                            If (t.SettingType = DeviceIn.DeviceSetting.SettingTypes.Current) Then
+                                            If (t.SettingType = DeviceIn.DeviceSetting.SettingTypes.LC) Then
                                                 t.SelectedSettingIndex = t.SettingValues.Count - 1
                                             End If
                                         Next
@@ -1196,7 +1196,7 @@ skipp:
                                     If (my_db.DeviceSettingsIncomer IsNot Nothing) Then
                                         For Each ch In my_db.DeviceSettingsIncomer
                                             For Each t In ch.Settings
-                                                If (t.SettingType = DeviceIn.DeviceSetting.SettingTypes.Current) Then
+                                                If (t.SettingType = DeviceIn.DeviceSetting.SettingTypes.LC) Then
                                                     t.SelectedSettingIndex = t.SettingValues.Count - 1
                                                 End If
                                             Next

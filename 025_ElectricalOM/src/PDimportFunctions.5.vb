@@ -72,7 +72,7 @@ Partial Module PDimportFunctions
                                 Dim Settings = ElectricalOMCommon.DeviceIn.CopySettings(dvin, dvin.Settings, True)
                                 For Each SC In Settings
                                     For Each S In SC.Settings
-                                        If (S.SettingType = ElectricalOMCommon.DeviceIn.DeviceSetting.SettingTypes.Amp) Then
+                                        If (S.SettingType = ElectricalOMCommon.DeviceIn.DeviceSetting.SettingTypes.LC) Then
                                             For Each dsval In S.SettingValues
                                                 ' Example: rating 100 A and C 0.8 give a target of
                                                 ' 80 A. Values 0.7, 0.8 and 0.9 give 70, 80 and 90
@@ -119,7 +119,7 @@ Partial Module PDimportFunctions
                         If settings_container IsNot Nothing Then
                             For Each SC In settings_container
                                 For Each S In SC.Settings
-                                    If (S.SettingType = ElectricalOMCommon.DeviceIn.DeviceSetting.SettingTypes.Amp) Then
+                                    If (S.SettingType = ElectricalOMCommon.DeviceIn.DeviceSetting.SettingTypes.LC) Then
                                         S.SelectedSettingIndex = S.SettingValues.Count - 1
                                     End If
                                 Next

@@ -16,7 +16,7 @@ Partial Module PDimportFunctions
             eleire = New ElectricalOMCommon.db
             eleire.VoltDropSetting = ElectricalOMCommon.element.eVoltDropSetting.FinalCircuits
             eleire.UseLimited = True
-            DirectCast(eleire, ElectricalOMCommon.db).PremisesSettings.PremisesType = ElectricalOMCommon.PremisesSettings.EnumPremisesType.Industrial
+            DirectCast(eleire, ElectricalOMCommon.db).PremisesSettings.PremisesType = ElectricalOMCommon.PremisesSettings.EnumPremisesType.IndustrialInstallation
             SetElementFromPDentity(eleire, PDEntity)
             Dim eledb As ElectricalOMCommon.db = eleire
             SetDBFromPDentity(eledb, PDEntity)

@@ -232,7 +232,7 @@ Public Class PFC_PanelPrintPages
         Dim line As New MiviTro.Professional.vdFigures.vdLine(Me.ActiveDoc, Me.frame.BoundingBox.UpperLeft, New gPoint(rOut.BoundingBox.Min.x, Me.frame.BoundingBox.UpperLeft.y))
         ActiveDoc.Model.Entities.AddItem(line)
 
-        Dim txt As New vdFigures.vdMText(ActiveDoc, PFCPanel.Description & " results:" & vbCrLf & "Total kVAr: " & PFCPanel.getTotalCapacitance(), line.EndPoint + New gPoint(0.25, -0.25), 0.2)
+        Dim txt As New vdMText(ActiveDoc, PFCPanel.Description & " results:" & vbCrLf & "Total kVAr: " & PFCPanel.getTotalCapacitance(), line.EndPoint + New gPoint(0.25, -0.25), 0.2)
         ActiveDoc.Model.Entities.AddItem(txt)
 
         ActiveDoc.Model.Entities.AddItem(rOut)
@@ -425,12 +425,12 @@ Public Class PFC_PanelPrintPages
                 ' The label sits 0.6 above the bar, or 0.3 below it when TEXT_DOWN is set.
                 If TEXT_DOWN Then plus = -1
 
-                Dim txt As New vdFigures.vdMText(ActiveDoc, WAY, New gPoint(dim_active_x, dim_active_y + plus * 0.3), 0.2)
+                Dim txt As New vdMText(ActiveDoc, WAY, New gPoint(dim_active_x, dim_active_y + plus * 0.3), 0.2)
 
                 If BarOption = BarOption.Starting Then
-                    txt.HorJustify = VdConstHorJust.VdTextHorJustLeft
+                    txt.HorJustify = VdConstHorJust.VdTextHorLeft
                 Else
-                    txt.HorJustify = VdConstHorJust.VdTextHorJustCenter
+                    txt.HorJustify = VdConstHorJust.VdTextHorCenter
                 End If
                 If DrawingMode Then
                     Me.DrawingModeSelecttion.Add(txt)
@@ -440,8 +440,8 @@ Public Class PFC_PanelPrintPages
             End If
 
             If BarOption <> BarOption.Empty Then
-                Dim ins = New vdFigures.vdCircle(ActiveDoc, New gPoint(dim_active_x, dim_active_y), 0.15 * 0.5)
-                ins.HatchProperties = New vdObjects.vdHatchProperties(VdConstFill.VdFillModeSolid)
+                Dim ins = New vdCircle(ActiveDoc, New gPoint(dim_active_x, dim_active_y), 0.15 * 0.5)
+                ins.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
                 ins.HatchProperties.FillBkColor.SystemColor = Color.Black
                 If DrawingMode Then
                     Me.DrawingModeSelecttion.Add(ins)
@@ -473,9 +473,9 @@ Public Class PFC_PanelPrintPages
         End If
         DrawLine(1)
 
-        Dim ins As vdFigures.vdInsert = AddSymbol(PFCPanel.Device.SymbolName)
+        Dim ins As vdInsert = AddSymbol(PFCPanel.Device.SymbolName)
 
-        Dim txt As New vdFigures.vdMText(ActiveDoc, PFCPanel.Device.getShortDescription(PFCPanel.DeviceSettings, PFC.type, 1, False, False, Nothing, False, False, True, Nothing, False, Nothing, False), ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
+        Dim txt As New vdMText(ActiveDoc, PFCPanel.Device.getShortDescription(PFCPanel.DeviceSettings, PFC.type, 1, False, False, Nothing, False, False, True, Nothing, False, Nothing, False), ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
         ' Multiline text grows downward, so it is lowered by its own height to sit beside the
         ' symbol.
         txt.InsertionPoint.y -= txt.BoundingBox.Height
@@ -491,7 +491,7 @@ Public Class PFC_PanelPrintPages
         DrawLine(0.5)
 
         ins = AddSymbol(db.conductor_Block, Math.PI, True, 0.5)
-        txt = New vdFigures.vdMText(ActiveDoc, db.CableLabelForSchematic, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
+        txt = New vdMText(ActiveDoc, db.CableLabelForSchematic, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
         txt.Rotation = Math.PI / 2
         txt.InsertionPoint.y -= txt.BoundingBox.Height
         txt.Update()
@@ -544,9 +544,9 @@ Public Class PFC_PanelPrintPages
             ins.InsertionPoint.x -= ins.BoundingBox.Width / 2
             dim_active_x -= ins.BoundingBox.Width / 2
             ins.Update()
-            Dim txt As New vdFigures.vdMText(ActiveDoc, PFCPanel.Controller, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
+            Dim txt As New vdMText(ActiveDoc, PFCPanel.Controller, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
             txt.InsertionPoint.x = ins.BoundingBox.MidPoint.x
-            txt.HorJustify = VdConstHorJust.VdTextHorJustCenter
+            txt.HorJustify = VdConstHorJust.VdTextHorCenter
             txt.InsertionPoint.y -= 5 / 4 * ins.BoundingBox.Height
             txt.Update()
             If DrawingMode Then
@@ -601,7 +601,7 @@ Public Class PFC_PanelPrintPages
 
             Dim ins = AddSymbol(cap.Device.SymbolName)
 
-            Dim txt_d As New vdFigures.vdMText(ActiveDoc, cap.Device.getShortDescription(cap.DeviceSettings, PFC.type, 1, False, False, Nothing, False, False, True, Nothing, False, Nothing, False), ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
+            Dim txt_d As New vdMText(ActiveDoc, cap.Device.getShortDescription(cap.DeviceSettings, PFC.type, 1, False, False, Nothing, False, False, True, Nothing, False, Nothing, False), ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
             txt_d.InsertionPoint.y -= (ins.BoundingBox.Height / 2)
             txt_d.InsertionPoint.x += (ins.BoundingBox.Width / 2)
 
@@ -634,7 +634,7 @@ Public Class PFC_PanelPrintPages
                 ElseIf cap.Switching = "Thyristor" Then
                     ins = AddSymbol("PFC_TRYRISTOR", 0, , 1.5)
                 End If
-                Dim txt As New vdFigures.vdMText(ActiveDoc, cap.Switching, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
+                Dim txt As New vdMText(ActiveDoc, cap.Switching, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
                 txt.InsertionPoint.y -= (3 / 2 * ins.BoundingBox.Height / 2)
                 txt.InsertionPoint.x += ins.BoundingBox.Width / 6
                 txt.Rotation = Math.PI / 2
@@ -660,7 +660,7 @@ Public Class PFC_PanelPrintPages
                     Else
                         AddSymbol("conductor_LLL", 0, , 0.25)
                     End If
-                    Dim txt2 As New vdFigures.vdMText(ActiveDoc, cap.Reactor, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
+                    Dim txt2 As New vdMText(ActiveDoc, cap.Reactor, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
                     txt2.InsertionPoint.y -= (2.8 * ins.BoundingBox.Height / 2)
                     txt2.InsertionPoint.x += ins.BoundingBox.Width / 2
                     txt2.Rotation = Math.PI / 2
@@ -675,14 +675,14 @@ Public Class PFC_PanelPrintPages
                 DrawLine(1)
                 ins = AddSymbol("PFC")
             End If
-            Dim txt0 As New vdFigures.vdMText(ActiveDoc, cap.Description, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
+            Dim txt0 As New vdMText(ActiveDoc, cap.Description, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
             txt0.InsertionPoint.x = ins.BoundingBox.MidPoint.x
             If (cap.IsSpare = True) Then
-                txt0.HorJustify = VdConstHorJust.VdTextHorJustRight
+                txt0.HorJustify = VdConstHorJust.VdTextHorRight
                 txt0.InsertionPoint.y -= 1.75 * ins.BoundingBox.Height
                 txt0.Rotation = Math.PI / 2
             Else
-                txt0.HorJustify = VdConstHorJust.VdTextHorJustCenter
+                txt0.HorJustify = VdConstHorJust.VdTextHorCenter
                 txt0.InsertionPoint.y -= 2 * ins.BoundingBox.Height
             End If
 
@@ -808,7 +808,7 @@ Public Class PFC_PanelPrintPages
             If lay.Name <> "0" Then
                 ShowPage(lay.Name, False)
                 Dim filename As String = Directories.Dir.Reporting.ToString + getGUID(False) & ".pdf"
-                Dim docPrint As New vdObjects.vdPrint(Me.ActiveDoc.ActiveLayOut.Printer) With {.PrinterName = filename}
+                Dim docPrint As New vdPrint(Me.ActiveDoc.ActiveLayOut.Printer) With {.PrinterName = filename}
                 ' This converts millimetres to hundredths of an inch. The A4 sides are swapped for
                 ' landscape, giving about 1169 by 827. Each margin is 1/40 of its side, roughly 29
                 ' and 21.
@@ -884,7 +884,7 @@ Public Class PFC_PanelPrintPages
             If (Me.main.Reportview1.watermark IsNot Nothing AndAlso Me.main.Reportview1.watermark.Length > 0) Then
                 Dim bounds As Box = pageRect.BoundingBox
 
-                Dim txt As New vdFigures.vdText(ActiveDoc, Me.main.Reportview1.watermark, bounds.MidPoint, bounds.Height / 20) With {.HorJustify = VdConstHorJust.VdTextHorJustCenter}
+                Dim txt As New vdText(ActiveDoc, Me.main.Reportview1.watermark, bounds.MidPoint, bounds.Height / 20) With {.HorJustify = VdConstHorJust.VdTextHorCenter}
 
                 txt.Rotation = Math.PI / 4
                 txt.PenColor.SystemColor = Color.Red
@@ -942,9 +942,9 @@ Public Class PFC_PanelPrintPages
         Dim doc As vdDocument = TryCast(sender, vdDocument)
         success = False
         If fileName.EndsWith(".dwg", True, System.Globalization.CultureInfo.InvariantCulture) Then
-            success = MiviTro.Professional.vdxFcnv.ConversionUtilities.OpenDwg(doc, fileName)
+            success = vdxFcnv.ConversionUtilities.OpenDwg(doc, fileName)
         ElseIf fileName.EndsWith(".dgn", True, System.Globalization.CultureInfo.InvariantCulture) Then
-            success = MiviTro.Professional.vdxFcnv.ConversionUtilities.OpenDwg(doc, fileName)
+            success = vdxFcnv.ConversionUtilities.OpenDwg(doc, fileName)
         ElseIf fileName.EndsWith(".dxf", True, System.Globalization.CultureInfo.InvariantCulture) Then
             ' The document is cleared and its actions are frozen while the DXF loads.
             ' EnsureDefaults then restores the default tables before actions resume.
@@ -963,9 +963,9 @@ Public Class PFC_PanelPrintPages
         Dim doc As vdDocument = TryCast(sender, vdDocument)
         success = False
         If fileName.EndsWith(".dwg", System.StringComparison.CurrentCultureIgnoreCase) Then
-            success = MiviTro.Professional.vdxFcnv.ConversionUtilities.SaveDwg(doc, fileName)
+            success = vdxFcnv.ConversionUtilities.SaveDwg(doc, fileName)
         ElseIf fileName.EndsWith(".dgn", System.StringComparison.CurrentCultureIgnoreCase) Then
-            success = MiviTro.Professional.vdxFcnv.ConversionUtilities.SaveDwg(doc, fileName)
+            success = vdxFcnv.ConversionUtilities.SaveDwg(doc, fileName)
         ElseIf fileName.EndsWith(".dxf", System.StringComparison.CurrentCultureIgnoreCase) Then
             ' DXF exports are always written as DXF2004.
             doc.Document.Version = "DXF2004"

@@ -7,7 +7,7 @@ Module RaCalculationFunctions
     ''' value must be a named member of its type. A combined or undefined enum value has no field,
     ''' so fi is Nothing and the next call fails. A Nothing value fails at GetType.
     ''' </summary>
-    Public Function GetDescription(Of T)(ByVal value As T) As String
+    <System.Runtime.CompilerServices.Extension()> Public Function GetDescription(Of T)(ByVal value As T) As String
 
         Dim fi As System.Reflection.FieldInfo = value.GetType().GetField(value.ToString())
 
@@ -32,51 +32,51 @@ Module RaCalculationFunctions
         Select Case soil
             Case EarthResistance.SoilType.Clay
                 Select Case rain
-                    Case EarthResistance.RainfallCondition.Heavy : Return 100.0
-                    Case EarthResistance.RainfallCondition.Moderate : Return 50.0
-                    Case EarthResistance.RainfallCondition.Light : Return 25.0
+                    Case EarthResistance.RainfallCondition.Wet : Return 100.0
+                    Case EarthResistance.RainfallCondition.Average : Return 50.0
+                    Case EarthResistance.RainfallCondition.Dry : Return 25.0
                 End Select
 
             Case EarthResistance.SoilType.Garden
                 Select Case rain
-                    Case EarthResistance.RainfallCondition.Heavy : Return 200.0
-                    Case EarthResistance.RainfallCondition.Moderate : Return 100.0
-                    Case EarthResistance.RainfallCondition.Light : Return 50.0
+                    Case EarthResistance.RainfallCondition.Wet : Return 200.0
+                    Case EarthResistance.RainfallCondition.Average : Return 100.0
+                    Case EarthResistance.RainfallCondition.Dry : Return 50.0
                 End Select
 
             Case EarthResistance.SoilType.Vegetal
                 Select Case rain
-                    Case EarthResistance.RainfallCondition.Heavy : Return 300.0
-                    Case EarthResistance.RainfallCondition.Moderate : Return 150.0
-                    Case EarthResistance.RainfallCondition.Light : Return 75.0
+                    Case EarthResistance.RainfallCondition.Wet : Return 300.0
+                    Case EarthResistance.RainfallCondition.Average : Return 150.0
+                    Case EarthResistance.RainfallCondition.Dry : Return 75.0
                 End Select
 
             Case EarthResistance.SoilType.Calcite
                 Select Case rain
-                    Case EarthResistance.RainfallCondition.Heavy : Return 500.0
-                    Case EarthResistance.RainfallCondition.Moderate : Return 250.0
-                    Case EarthResistance.RainfallCondition.Light : Return 120.0
+                    Case EarthResistance.RainfallCondition.Wet : Return 500.0
+                    Case EarthResistance.RainfallCondition.Average : Return 250.0
+                    Case EarthResistance.RainfallCondition.Dry : Return 120.0
                 End Select
 
-            Case EarthResistance.SoilType.Sand
+            Case EarthResistance.SoilType.SandySoil
                 Select Case rain
-                    Case EarthResistance.RainfallCondition.Heavy : Return 1000.0
-                    Case EarthResistance.RainfallCondition.Moderate : Return 500.0
-                    Case EarthResistance.RainfallCondition.Light : Return 250.0
+                    Case EarthResistance.RainfallCondition.Wet : Return 1000.0
+                    Case EarthResistance.RainfallCondition.Average : Return 500.0
+                    Case EarthResistance.RainfallCondition.Dry : Return 250.0
                 End Select
 
             Case EarthResistance.SoilType.FloorMortar
                 Select Case rain
-                    Case EarthResistance.RainfallCondition.Heavy : Return 3000.0
-                    Case EarthResistance.RainfallCondition.Moderate : Return 1500.0
-                    Case EarthResistance.RainfallCondition.Light : Return 800.0
+                    Case EarthResistance.RainfallCondition.Wet : Return 3000.0
+                    Case EarthResistance.RainfallCondition.Average : Return 1500.0
+                    Case EarthResistance.RainfallCondition.Dry : Return 800.0
                 End Select
 
             Case EarthResistance.SoilType.Rock
                 Select Case rain
-                    Case EarthResistance.RainfallCondition.Heavy : Return 10000.0
-                    Case EarthResistance.RainfallCondition.Moderate : Return 5000.0
-                    Case EarthResistance.RainfallCondition.Light : Return 2500.0
+                    Case EarthResistance.RainfallCondition.Wet : Return 10000.0
+                    Case EarthResistance.RainfallCondition.Average : Return 5000.0
+                    Case EarthResistance.RainfallCondition.Dry : Return 2500.0
                 End Select
         End Select
 
@@ -235,7 +235,7 @@ Module RaCalculationFunctions
                                               ByVal s As Double) As Double
 
         Dim a = d / 2.0
-        Dim z = Z_FromTable3(EarthResistance.RodEncasedArrangement.ThreeRods, a, s)
+        Dim z = Z_FromTable3(EarthResistance.RodEncasedArrangement.ThreeRodsTriangle, a, s)
 
         Return R_EncasedRods_AssumingD(rho, rhoC, L, d, delta, z)
 
@@ -249,7 +249,7 @@ Module RaCalculationFunctions
                                           ByVal s As Double) As Double
 
         Dim a = d / 2.0
-        Dim z = Z_FromTable3(EarthResistance.RodEncasedArrangement.FourRods, a, s)
+        Dim z = Z_FromTable3(EarthResistance.RodEncasedArrangement.FourRodsSquare, a, s)
 
         Return R_EncasedRods_AssumingD(rho, rhoC, L, d, delta, z)
 
@@ -263,7 +263,7 @@ Module RaCalculationFunctions
                                             ByVal s As Double) As Double
 
         Dim a = d / 2.0
-        Dim z = Z_FromTable3(EarthResistance.RodEncasedArrangement.SixRods, a, s)
+        Dim z = Z_FromTable3(EarthResistance.RodEncasedArrangement.SixRodsSymmetric, a, s)
 
         Return R_EncasedRods_AssumingD(rho, rhoC, L, d, delta, z)
 
@@ -307,11 +307,11 @@ Module RaCalculationFunctions
         Select Case arr
             Case EarthResistance.RodEncasedArrangement.TwoRods
                 n = 2 : beta_z = 1.0
-            Case EarthResistance.RodEncasedArrangement.ThreeRods
+            Case EarthResistance.RodEncasedArrangement.ThreeRodsTriangle
                 n = 3 : beta_z = 1.0
-            Case EarthResistance.RodEncasedArrangement.FourRods
+            Case EarthResistance.RodEncasedArrangement.FourRodsSquare
                 n = 4 : beta_z = Math.Sqrt(2.0)
-            Case EarthResistance.RodEncasedArrangement.SixRods
+            Case EarthResistance.RodEncasedArrangement.SixRodsSymmetric
                 n = 6 : beta_z = 6.0
             Case EarthResistance.RodEncasedArrangement.EightRodsRing
                 n = 8 : beta_z = 52.0
@@ -425,7 +425,7 @@ Module RaCalculationFunctions
                     Dim s = er.RodsSpacing    '// edge-to-edge
                     Return R_TwoRods_Encased(rho, rhoC, L, d, delta, s)
 
-                Case EarthResistance.RodEncasedArrangement.ThreeRods
+                Case EarthResistance.RodEncasedArrangement.ThreeRodsTriangle
                     Dim rho = er.SoilResistivity
                     Dim rhoC = er.RodsBackfillResistivity
                     Dim delta = er.RodsConcreteThickness
@@ -434,7 +434,7 @@ Module RaCalculationFunctions
                     Dim s = er.RodsSpacing
                     Return R_ThreeRodsSymmetric_Encased(rho, rhoC, L, d, delta, s)
 
-                Case EarthResistance.RodEncasedArrangement.FourRods
+                Case EarthResistance.RodEncasedArrangement.FourRodsSquare
                     Dim rho = er.SoilResistivity
                     Dim rhoC = er.RodsBackfillResistivity
                     Dim delta = er.RodsConcreteThickness
@@ -443,7 +443,7 @@ Module RaCalculationFunctions
                     Dim s = er.RodsSpacing
                     Return R_FourRodsSquare_Encased(rho, rhoC, L, d, delta, s)
 
-                Case EarthResistance.RodEncasedArrangement.SixRods
+                Case EarthResistance.RodEncasedArrangement.SixRodsSymmetric
                     Dim rho = er.SoilResistivity
                     Dim rhoC = er.RodsBackfillResistivity
                     Dim delta = er.RodsConcreteThickness
@@ -481,7 +481,7 @@ Module RaCalculationFunctions
 
             ' Aligned is the only bare arrangement that reads RodsNumber, and the triangle always
             ' assumes 3 rods.
-            Case EarthResistance.RodClusterArrangement.Aligned
+            Case EarthResistance.RodClusterArrangement.ParallelAligned
                 Dim rho = er.SoilResistivity
                 Dim L = er.RodLength
                 Dim d = er.RodDiameter
@@ -489,14 +489,14 @@ Module RaCalculationFunctions
                 Dim s = er.RodsSpacing
                 Return R_AlignedParallelRods(rho, L, d, n, s)
 
-            Case EarthResistance.RodClusterArrangement.Triangle3Rods
+            Case EarthResistance.RodClusterArrangement.ThreeRodsTriangle
                 Dim rho = er.SoilResistivity
                 Dim L = er.RodLength
                 Dim d = er.RodDiameter
                 Dim s = er.RodsSpacing
                 Return R_EquilateralTriangle3Rods(rho, L, d, s)
 
-            Case EarthResistance.RodClusterArrangement.HollowSquareConfig
+            Case EarthResistance.RodClusterArrangement.FourRodsSquare
                 Dim rho = er.SoilResistivity
                 Dim L = er.RodLength
                 Dim d = er.RodDiameter
@@ -654,7 +654,7 @@ Module RaCalculationFunctions
         If er Is Nothing Then Return 0.0
 
         Select Case er.StripsArrangement
-            Case EarthResistance.StripsArrangementType.Single
+            Case EarthResistance.StripsArrangementType.StraightSingle
 
                 Dim rho = er.SoilResistivity
                 ' StripLength is passed as the total length for the multi-leg layouts, and as the
@@ -665,7 +665,7 @@ Module RaCalculationFunctions
                 Dim ct = er.StripConductorType
                 Return R_StraightSingleRun(rho, L, h, d, ct)
 
-            Case EarthResistance.StripsArrangementType.Parallel
+            Case EarthResistance.StripsArrangementType.MultipleParallelStraight
 
                 Dim rho = er.SoilResistivity
                 Dim L = er.StripLength
@@ -676,7 +676,7 @@ Module RaCalculationFunctions
                 Dim s = er.StripsRunsSpacing
                 Return R_ParallelRunsOneEnd(rho, L, h, d, ct, n, s)
 
-            Case EarthResistance.StripsArrangementType.RightAngle
+            Case EarthResistance.StripsArrangementType.TwoEqualLength
 
                 Dim rho = er.SoilResistivity
                 Dim L = er.StripLength
@@ -685,7 +685,7 @@ Module RaCalculationFunctions
                 Dim ct = er.StripConductorType
                 Return R_RightAngleTwoLegs(rho, L, h, d, ct)
 
-            Case EarthResistance.StripsArrangementType.StarThreeLegs120
+            Case EarthResistance.StripsArrangementType.ThreeEqualLength
 
                 Dim rho = er.SoilResistivity
                 Dim L = er.StripLength
@@ -694,7 +694,7 @@ Module RaCalculationFunctions
                 Dim ct = er.StripConductorType
                 Return R_StarThreeLegs120(rho, L, h, d, ct)
 
-            Case EarthResistance.StripsArrangementType.Cruciform
+            Case EarthResistance.StripsArrangementType.FourEqualLengthCruciform
 
                 Dim rho = er.SoilResistivity
                 Dim L = er.StripLength

@@ -259,7 +259,7 @@ Public Class RaCalculationNew
                 pnlMethodControls.Controls.Add(Control)
                 AddHandler Control.ValuesChanged, AddressOf Controls_ValuesChanged
 
-            Case EarthResistanceMethod.Strips
+            Case EarthResistanceMethod.StripsRoundConductor
                 Dim Control = New RaStripsControl(earthRes)
                 Control.Dock = DockStyle.Fill
                 pnlMethodControls.Controls.Add(Control)
@@ -310,7 +310,7 @@ Public Class RaCalculationNew
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaRodsControl)
             Case EarthResistanceMethod.Plates
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaPlatesControl)
-            Case EarthResistanceMethod.Strips
+            Case EarthResistanceMethod.StripsRoundConductor
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaStripsControl)
             Case EarthResistanceMethod.Mesh
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaMeshControl)
@@ -549,7 +549,7 @@ Public Class RaCalculationNew
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaRodsControl)
             Case EarthResistanceMethod.Plates
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaPlatesControl)
-            Case EarthResistanceMethod.Strips
+            Case EarthResistanceMethod.StripsRoundConductor
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaStripsControl)
             Case EarthResistanceMethod.Mesh
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaMeshControl)
@@ -690,7 +690,7 @@ Public Class RaCalculationNew
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaRodsControl)
             Case EarthResistanceMethod.Plates
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaPlatesControl)
-            Case EarthResistanceMethod.Strips
+            Case EarthResistanceMethod.StripsRoundConductor
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaStripsControl)
             Case EarthResistanceMethod.Mesh
                 currentControl = TryCast(pnlMethodControls.Controls(0), RaMeshControl)
@@ -721,7 +721,7 @@ Public Class RaCalculationNew
                     ' tsbAdd_Click refuses.
                     Rt = (soilresistivity / 4) * Math.Sqrt(Math.PI / earthRes.PlatesArea)
 
-                Case EarthResistanceMethod.Strips
+                Case EarthResistanceMethod.StripsRoundConductor
 
                     Rt = CalculateRtaStrips(earthRes)
 

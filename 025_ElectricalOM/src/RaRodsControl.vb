@@ -63,11 +63,11 @@ Public Class RaRodsControl
             If Double.TryParse(nudSpacing.Text, value_dbl) Then _earthresistance.RodsSpacing = value_dbl
             _earthresistance.RodEncased = cbxEncased.Checked
             If cbxEncased.Checked Then
-                _earthresistance.RodsArrangement = ElectricalOMCommon.EarthResistance.RodClusterArrangement.none
+                _earthresistance.RodsArrangement = ElectricalOMCommon.EarthResistance.RodClusterArrangement.NA
                 _earthresistance.RodsEncasedArrangement = _arrIndex
             Else
                 _earthresistance.RodsArrangement = _arrIndex
-                _earthresistance.RodsEncasedArrangement = ElectricalOMCommon.EarthResistance.RodEncasedArrangement.none
+                _earthresistance.RodsEncasedArrangement = ElectricalOMCommon.EarthResistance.RodEncasedArrangement.NA
             End If
 
         End If
@@ -133,13 +133,13 @@ Public Class RaRodsControl
         cbxArrangement.Items.Clear()
         If cbxEncased.Checked Then
             For Each arr As ElectricalOMCommon.EarthResistance.RodEncasedArrangement In [Enum].GetValues(GetType(ElectricalOMCommon.EarthResistance.RodEncasedArrangement))
-                If arr = ElectricalOMCommon.EarthResistance.RodEncasedArrangement.none Then Continue For
+                If arr = ElectricalOMCommon.EarthResistance.RodEncasedArrangement.NA Then Continue For
                 cbxArrangement.Items.Add(RaCalculationFunctions.GetDescription(arr))
             Next
             Return
         End If
         For Each arr As ElectricalOMCommon.EarthResistance.RodClusterArrangement In [Enum].GetValues(GetType(ElectricalOMCommon.EarthResistance.RodClusterArrangement))
-            If arr = ElectricalOMCommon.EarthResistance.RodClusterArrangement.none Then Continue For
+            If arr = ElectricalOMCommon.EarthResistance.RodClusterArrangement.NA Then Continue For
             cbxArrangement.Items.Add(RaCalculationFunctions.GetDescription(arr))
         Next
     End Sub

@@ -36,7 +36,7 @@ Public Class RaStripsControl
     Private Sub InitCbxType()
         cbxType.Items.Clear()
         For Each type As EarthResistance.ConductorType In [Enum].GetValues(GetType(EarthResistance.ConductorType))
-            If type <> EarthResistance.ConductorType.UNKNOWN Then
+            If type <> EarthResistance.ConductorType.NA Then
                 cbxType.Items.Add(type.ToString)
             End If
         Next
@@ -119,7 +119,7 @@ Public Class RaStripsControl
     Private Sub InitCbxArrangement()
         cbxArrangement.Items.Clear()
         For Each type As EarthResistance.StripsArrangementType In [Enum].GetValues(GetType(EarthResistance.StripsArrangementType))
-            If type <> EarthResistance.StripsArrangementType.UNKNOWN Then
+            If type <> EarthResistance.StripsArrangementType.NA Then
                 cbxArrangement.Items.Add(type.GetDescription)
             End If
         Next

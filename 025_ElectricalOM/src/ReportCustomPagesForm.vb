@@ -252,7 +252,7 @@ Friend Class ReportCustomPagesForm
 
     Private Function KindText(p As ReportCustomPage) As String
         Select Case p.Kind
-            Case ReportCustomPage.PageKind.TextPage
+            Case ReportCustomPage.PageKind.Text
                 Return T("Text page (typed or Word)", "Σελίδα κειμένου (πληκτρολόγηση ή Word)")
             Case ReportCustomPage.PageKind.EmbeddedPdf
                 ' A kept PDF without bytes shows "0.0 MB".
@@ -432,7 +432,7 @@ Friend Class ReportCustomPagesForm
                         ' A failure is reported per file, and the other files are still added.
                         Continue For
                     End If
-                    _pages.Add(New ReportCustomPage() With {.Kind = ReportCustomPage.PageKind.TextPage,
+                    _pages.Add(New ReportCustomPage() With {.Kind = ReportCustomPage.PageKind.Text,
                                                             .Description = Path.GetFileNameWithoutExtension(file), .Rtf = rtf})
                 Next
             Finally
@@ -445,7 +445,7 @@ Friend Class ReportCustomPagesForm
 
     ' A typed page is written in RichTextPageForm under the page's name; Cancel adds nothing
     Private Sub AddText(sender As Object, e As EventArgs)
-        Dim p As New ReportCustomPage() With {.Kind = ReportCustomPage.PageKind.TextPage,
+        Dim p As New ReportCustomPage() With {.Kind = ReportCustomPage.PageKind.Text,
                                               .Description = T("Page ", "Σελίδα ") & (_pages.Count + 1)}
         Using dlg As New RichTextPageForm(p.Description, Nothing)
             ' On Cancel the new page is dropped before it reaches the list.
@@ -463,7 +463,7 @@ Friend Class ReportCustomPagesForm
     ''' </summary>
     Private Sub EditOrOpen(p As ReportCustomPage)
         If p Is Nothing Then Return
-        If p.Kind = ReportCustomPage.PageKind.TextPage Then
+        If p.Kind = ReportCustomPage.PageKind.Text Then
             Using dlg As New RichTextPageForm(p.Description, p.Rtf)
                 ' Cancel leaves the text as it was; the editor never changes the description.
                 If dlg.ShowDialog(Me) = DialogResult.OK Then p.Rtf = dlg.Rtf
@@ -482,7 +482,7 @@ Friend Class ReportCustomPagesForm
 
     Private Sub SwitchStorage(sender As Object, e As EventArgs)
         Dim p = Selected
-        If p Is Nothing OrElse p.Kind = ReportCustomPage.PageKind.TextPage Then Return
+        If p Is Nothing OrElse p.Kind = ReportCustomPage.PageKind.Text Then Return
         ' The index is kept so the same row is selected again after the grid is rebuilt.
         Dim index = _pages.IndexOf(p)
         If p.Kind = ReportCustomPage.PageKind.EmbeddedPdf Then

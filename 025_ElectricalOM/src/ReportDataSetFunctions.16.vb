@@ -370,7 +370,7 @@ Partial Module ReportDataSetFunctions
                                                 End If
                                                 ' The curve law is named only for a long-time Ir
                                                 ' setting that has a law and more than one option.
-                                                If item.Selected.SettingType = DeviceSetting.SettingTypes.IrLT AndAlso item.Selected.LTLaw > 0 AndAlso item.Settings.Count > 1 Then
+                                                If item.Selected.SettingType = DeviceSetting.SettingTypes.LT AndAlso item.Selected.LTLaw > 0 AndAlso item.Settings.Count > 1 Then
                                                     setText &= " Curve: " & LTLawName(item.Selected.LTLaw)
                                                 End If
                                                 ' The line always ends here, whether or not an I²t

@@ -336,7 +336,7 @@ Partial Module ReportDataSetFunctions
                                         End If
                                         ' The curve law is shown only for a long-delay setting
                                         ' that has a law and more than one option.
-                                        If relset.Selected.SettingType = DeviceIn.DeviceSetting.SettingTypes.LONG_DELAYED AndAlso relset.Selected.LTLaw > 0 AndAlso relset.Settings.Count > 1 Then
+                                        If relset.Selected.SettingType = DeviceIn.DeviceSetting.SettingTypes.LT AndAlso relset.Selected.LTLaw > 0 AndAlso relset.Settings.Count > 1 Then
                                             str &= " Curve: " & ElectricalOMCommon.DeviceIn.LTLawName(relset.Selected.LTLaw)
                                         End If
                                         ' Every non-relay setting ends its line here, whether or

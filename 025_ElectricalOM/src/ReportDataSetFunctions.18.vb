@@ -353,7 +353,7 @@ Partial Module ReportDataSetFunctions
                 If AC.DC Then
                     ' For DC, the max power label appears only when the AC standard is 2018.
                     ' Otherwise the Standard column stays empty.
-                    If AC.StandardDC = EnumArcFlashStudyStandardDC.Strokes_Method Then
+                    If AC.StandardDC = EnumArcFlashStudyStandardDC.Strokes Then
                         draw1.Standard = "DC Strokes Method"
                     ElseIf AC.Standard = EnumArcFlashStudyStandard.ieee_1584_2018 Then
                         draw1.Standard = "DC Max Power Method"

@@ -419,7 +419,7 @@ Partial Module ReportDataSetFunctions
 
         ' A hidden conductor shows "-". A busbar shows only its symbol, without the short
         ' description.
-        Row.Cable = If(el.HideConductor, "-", el.get_CableSymbolization(True) & If(el.IsBusbar, "", " " & el._CableShortDiscription))
+        Row.Cable = If(el.HideConductor, "-", el.CableSymbolization(True) & If(el.IsBusbar, "", " " & el._CableShortDiscription))
 
         If el._CalculatedFlag Then
             ' Contribution in kA is rated amps × multiplier / 1000. For example, 50 A × 3 gives

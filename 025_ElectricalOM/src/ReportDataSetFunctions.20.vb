@@ -143,7 +143,7 @@ Partial Module ReportDataSetFunctions
                     r.CPD_In = el.DeviceInSC.Rating
                     r.CPD_Ir = el.DeviceInSC.getIr(el.DeviceSettings)
                     r.CPD_Type = el.DeviceInSC.DeviceFamelyType.ToString
-                    If el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCB OrElse el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCCB OrElse el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCPC Then
+                    If el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCB OrElse el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCCB OrElse el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MPCB Then
                         r.CPD_Type &= " " & el.DeviceInSC.MCBCurveType
                     End If
                 Else

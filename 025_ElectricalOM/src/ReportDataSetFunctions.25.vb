@@ -1283,7 +1283,7 @@ verify5:
         End If
 
 
-        row.conductors = element.get_CableSymbolization(True)
+        row.conductors = element.CableSymbolization(True)
 
         row.cable_class = element._CableClass
         row.cable_id = element._CableID
@@ -1448,7 +1448,7 @@ verify5:
 
         ' AndAlso binds tighter: NCC_CAI always remaps, while IEC-family regulations remap only
         ' for reference D.
-        If GlobalData.Regulation = GlobalData.EnumRegulation.NCC_CAI OrElse GlobalData.IsIECFamily() AndAlso reference = "D" Then
+        If GlobalData.Regulation = GlobalData.EnumRegulation._18th2026 OrElse GlobalData.IsIECFamily() AndAlso reference = "D" Then
             Dim info_code As String = install("info_code")
 
             If ElectricalOMCommon.Electrical2OMeditionFunctions.methods_descriptions.ContainsKey(info_code) AndAlso ElectricalOMCommon.Electrical2OMeditionFunctions.methods_descriptions(info_code).ContainsKey("RefIEC") Then

@@ -336,7 +336,7 @@ Partial Module ReportDataSetFunctions
 
             If e.HideConductor = False AndAlso e.kind <> "1000" Then
 
-                Dim ee = s.ELEMENT.NewRow
+                Dim ee = s.ELEMENT.NewELEMENTRow
 
                 ee.DBKey = db.Key
                 ee.key = e.Key

@@ -338,7 +338,7 @@ Partial Module ReportDataSetFunctions
                 row.cable =
                 be.CableSymbolization(True) + vbCrLf +
                 be.CableShortDiscription +
-                If(((be.CableDisplayShceme = element.EnumCableDisplayShceme.Κωδικός) OrElse (be.CableDisplayShceme = element.EnumCableDisplayShceme.ΚωδικόςΚαιΤύπος)) AndAlso (be.CableID IsNot Nothing) AndAlso (be.CableID.Length > 0), vbCrLf + be.CableID, "")
+                If(((be.CableDisplayShceme = element.EnumCableDisplayShceme.CableID) OrElse (be.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup)) AndAlso (be.CableID IsNot Nothing) AndAlso (be.CableID.Length > 0), vbCrLf + be.CableID, "")
                 ' When lengths are excluded from schedules, the cell is empty rather than "-".
                 row.Length = If(main.ProjectData.ExcludeLengthFromSchedules, "", CStr(element.ReportLength(be.length)) + be.LengthAllowanceText)
             End If

@@ -257,7 +257,7 @@ Partial Module ReportDataSetFunctions
         Else
             ' _SameAsParent is resolved to the active supply's earthing system, so the report
             ' never prints the enum name for it.
-            newrow_db.EarthingArrangements = "Earthing Arrangements: " & If(db.EarthSysEffective = ElectricalOMCommon.db.EnumEarthSys._SameAsParent, main.ActiveSupply.EarthingSystemForPropertyGrid, db.EarthSysEffective.ToString)
+            newrow_db.EarthingArrangements = "Earthing Arrangements: " & If(db.EarthSysEffective = ElectricalOMCommon.db.EnumEarthSys.Upstream, main.ActiveSupply.EarthingSystemForPropertyGrid, db.EarthSysEffective.ToString)
         End If
         newrow_db.ConnectedFrom = db.SupplyFromPrefix
         newrow_db.Mounting = db.Mounting

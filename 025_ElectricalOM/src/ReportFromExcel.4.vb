@@ -408,7 +408,7 @@ Partial Public Class ReportFromExcel
                 ' shows "R". Boards always show "RAD".
                 If TypeOf element Is ElectricalOMCommon.db = False AndAlso element.TypeElement.RingCircuit Then
                     Return "R"
-                ElseIf TypeOf element Is ElectricalOMCommon.db = False AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.eLighting Then
+                ElseIf TypeOf element Is ElectricalOMCommon.db = False AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                     Return "LTG"
                 Else
 
@@ -658,7 +658,7 @@ Partial Public Class ReportFromExcel
                 If element.SPD Then
                     Return element.SPDSettings.ConductorSize & "mm² + " & element.SPDSettings.CPCSize & "mm² E"
                 Else
-                    Return element.get_CableSymbolization(True)
+                    Return element.CableSymbolization(True)
                 End If
             ElseIf cell_code = "&c" & extra_txt_for_split & "_cable_fire_rated" AndAlso showConductor Then
                 ' The FP key counts by being present in the cable entry. Its value is not read.
@@ -969,7 +969,7 @@ Partial Public Class ReportFromExcel
                 If element.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.eLoad Then
                     If element.TypeElement.IsMotor Then
                         Return element.MotorStartingCurrentM
-                    ElseIf element.TypeElement.LightingWithGearLosses AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.eLighting Then
+                    ElseIf element.TypeElement.LightingWithGearLosses AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                         Return 1.8
                     Else
                         Return 1
@@ -984,7 +984,7 @@ Partial Public Class ReportFromExcel
                         ' Motors use IbNoContinuous instead of Ib. Example: lighting with gear
                         ' losses at Ib 10 shows 18.
                         Return Math.Round(element.MotorStartingCurrentM * element.IbNoContinuous(), 2)
-                    ElseIf element.TypeElement.LightingWithGearLosses AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.eLighting Then
+                    ElseIf element.TypeElement.LightingWithGearLosses AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                         Return Math.Round(element.Ib * 1.8, 2)
                     Else
                         Return Math.Round(element.Ib, 2)
@@ -999,7 +999,7 @@ Partial Public Class ReportFromExcel
                         ' × 3 / 1000 = 41.4. The lighting branch leaves out the type factor. A
                         ' load of kind "999" returns nothing here and goes to the fallbacks.
                         Return Math.Round(element.MotorStartingCurrentM * element.IbNoContinuous() * element.VoltsPhase * element.type / 1000.0#, 2)
-                    ElseIf element.TypeElement.LightingWithGearLosses AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.eLighting Then
+                    ElseIf element.TypeElement.LightingWithGearLosses AndAlso element.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                         Return Math.Round(element.Ib * 1.8 * element.VoltsPhase / 1000.0#, 2)
                     ElseIf element.kind <> "999" Then
                         Return Math.Round(element.Ib * element.VoltsPhase * element.type / 1000.0#, 2)
@@ -1235,18 +1235,18 @@ Partial Public Class ReportFromExcel
                     ' MCB and RCBO ratings are mutually exclusive by device family. The RCBO text
                     ' is "Inn/IDn", e.g. "32/30". The code that does not apply goes to the
                     ' fallbacks.
-                    If element.DeviceInSC.DeviceFamelyType <> ElectricalOMCommon.DeviceType.EnumDeviceInType.eDeviceTypeRCD Then
+                    If element.DeviceInSC.DeviceFamelyType <> ElectricalOMCommon.DeviceType.EnumDeviceInType.RCD Then
                         Return Math.Round(element.Inn, 2)
                     End If
                 ElseIf cell_code = "&c" & extra_txt_for_split & "_RCBO_Rating" Then
-                    If element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.eDeviceTypeRCD Then
+                    If element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCD Then
                         Return Math.Round(element.Inn, 2) & "/" & element.DeviceInSC.IDn_RCD(element.DeviceSettings)
                     End If
                 ElseIf cell_code = "&c" & extra_txt_for_split & "_RCDType" Then ''for splitting in pdf report table
 
                     ' An RCBO device gives its rcbo_type, a separate RCD its classification. With
                     ' neither, the code goes to the fallbacks.
-                    If element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.eDeviceTypeRCD Then
+                    If element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCD Then
                         Return element.rcbo_type
                     ElseIf element.use_rcd Then
                         Return element.rcd_classification_type
@@ -1427,7 +1427,7 @@ Partial Public Class ReportFromExcel
                     ' by key, "Total" and "Spare_capacity_per".
                     Return db.getWaySpareSpaceDetails()("Total")
                 ElseIf cell_code = "&f_db_incoming_cable" Then
-                    Return db.get_CableSymbolization(True)
+                    Return db.CableSymbolization(True)
                 ElseIf cell_code = "&f_db_incoming_cable_ID" Then
                     Return db.CableID
                 ElseIf cell_code = "&f_db_spare_per" Then

@@ -290,7 +290,7 @@ Partial Public Class ReportFromExcel
                 Dim mergidRange As Cell = Nothing
                 Dim rowat1 As Integer = -1
 
-                If ExcelTemplateType = EnumExcelTemplateType.HL_DB_SCHEDULES Then
+                If ExcelTemplateType = EnumExcelTemplateType.HL_DB_SCHEDULE Then
                     nodes = New List(Of Tree.TreeNode)
                     ' The nodes of a split child board are inlined straight after that board, so
                     ' its circuits appear on the parent's sheet.

@@ -90,7 +90,7 @@ Partial Public Module Revit
 
         xel1.Add(New XElement("param", New XAttribute("name", "[eom] Wiring arrangment"), New XAttribute("value", el.rvt_getWiringArrangment())))
         xel1.Add(New XElement("param", New XAttribute("name", "[eom] Cable type"), New XAttribute("value", el.CableShortDiscription)))
-        xel1.Add(New XElement("param", New XAttribute("name", "[eom] Cable makeup"), New XAttribute("value", el.get_CableSymbolization(True))))
+        xel1.Add(New XElement("param", New XAttribute("name", "[eom] Cable makeup"), New XAttribute("value", el.CableSymbolization(True))))
 
         If _map_params_with_id Then
 

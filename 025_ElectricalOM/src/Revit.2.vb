@@ -341,7 +341,7 @@ Partial Public Module Revit
                                 supply.type = element.EnumType.ThreePhase
                                 supply.Text = "Supply"
                                 supply = _main._schematics_control._ptr_root._create_new_supply_from_scratch(supply.type)
-                                supply.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.IndustrialPremises
+                                supply.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.IndustrialInstallation
                             Else
                                 supply = _existing_supply
                                 Dim _root As RootContainer = rvt_main._schematics_control._ptr_root

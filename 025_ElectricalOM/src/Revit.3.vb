@@ -343,7 +343,7 @@ Partial Public Module Revit
         For Each d As ElectricalOMCommon.element In db.Nodes
             If TypeOf d Is ElectricalOMCommon.db Then
                 RemoveAllRevitEmpty(d, spares_to_rem)
-            ElseIf d.Rvt_Type = ElectricalOMCommon.element.EnumRevitType.revitSpare Then
+            ElseIf d.Rvt_Type = ElectricalOMCommon.element.EnumRevitType.Spare Then
                 ' Spares are grouped under their direct parent board and only collected here, so
                 ' the caller can remove them after the walk.
                 If Not spares_to_rem.ContainsKey(db) Then

@@ -893,7 +893,7 @@ Partial Public Module Revit
                     For i1 As Integer = 0 To number_of_empty - 1
                         Dim ele As New element
                         ele._kind = "1000"
-                        ele.Rvt_Type = element.EnumRevitType.Rvt_Empty
+                        ele.Rvt_Type = element.EnumRevitType.Empty
                         ele._PlanPrefix = next_num + i1
                         ele._Description = "empty"
                         rvt_main.InitValvanix_elementLoad(ele)

@@ -12,11 +12,11 @@ Public Class SupplyVoltageRegulationSetting
 
         ElseIf RadioButton2.Checked = True Then
 
-            editSupply.VoltageRegSetting = supply.EnumVoltageRegulationSetting.SystemDesignLoad
+            editSupply.VoltageRegSetting = supply.EnumVoltageRegulationSetting.RunningLoad
 
         ElseIf RadioButton3.Checked = True Then
 
-            editSupply.VoltageRegSetting = supply.EnumVoltageRegulationSetting.SourceFullLoad
+            editSupply.VoltageRegSetting = supply.EnumVoltageRegulationSetting.FullLoad
 
         End If
 
@@ -103,11 +103,11 @@ Public Class SupplyVoltageRegulationSetting
 
             RadioButton1.Checked = True
 
-        ElseIf editSupply.VoltageRegSetting = supply.EnumVoltageRegulationSetting.SystemDesignLoad Then
+        ElseIf editSupply.VoltageRegSetting = supply.EnumVoltageRegulationSetting.RunningLoad Then
 
             RadioButton2.Checked = True
 
-        ElseIf editSupply.VoltageRegSetting = supply.EnumVoltageRegulationSetting.SourceFullLoad Then
+        ElseIf editSupply.VoltageRegSetting = supply.EnumVoltageRegulationSetting.FullLoad Then
 
             RadioButton3.Checked = True
 

@@ -70,7 +70,7 @@ Public Class SystemDetailsControl
             RadioButton25V.Text = "25 V AC"
         End If
 
-        If ps.TouchVoltageSetting = ElectricalOMCommon.PremisesSettings.EnumTouchVoltage.V_50 Then
+        If ps.TouchVoltageSetting = ElectricalOMCommon.PremisesSettings.EnumTouchVoltage.TV_50 Then
             RadioButton50V.Checked = True
         Else
             RadioButton25V.Checked = True
@@ -88,9 +88,9 @@ Public Class SystemDetailsControl
         PremisesSetting.PremisesType = premimisedTypes(ComboBoxInstallationType.SelectedIndex)
 
         If RadioButton50V.Checked Then
-            PremisesSetting.TouchVoltageSetting = ElectricalOMCommon.PremisesSettings.EnumTouchVoltage.V_50
+            PremisesSetting.TouchVoltageSetting = ElectricalOMCommon.PremisesSettings.EnumTouchVoltage.TV_50
         Else
-            PremisesSetting.TouchVoltageSetting = ElectricalOMCommon.PremisesSettings.EnumTouchVoltage.V_25
+            PremisesSetting.TouchVoltageSetting = ElectricalOMCommon.PremisesSettings.EnumTouchVoltage.TV_25
         End If
 
         If ElectricalOMCommon.GlobalData.IsASNZS3000 Then

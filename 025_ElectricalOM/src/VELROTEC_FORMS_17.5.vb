@@ -66,7 +66,7 @@ Partial Public Class VELROTEC_FORMS_17
 
             Dim d1 As element = CType(CC, element)
             If Not d1.IsActiveSaved Then Continue For
-            If d1.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.ΠΙΝΑΚΑΣ Then
+            If d1.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
                 Dim mydb As ElectricalOMCommon.db = d1
 
                 ' In inverter mode a rectifier/inverter board counts as one load and is not
@@ -99,7 +99,7 @@ Partial Public Class VELROTEC_FORMS_17
                     countElementAndCalcPower(d1, kind, type, calcType, False)
                 End If
 
-            ElseIf d1.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.ΓΡΑΜΜΗ Then
+            ElseIf d1.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Then
 
                 ' ItsM lets circuits with a non-numeric kind join the single-phase kind "25" group
                 ' or the three-phase kind "7" group, as long as the types agree.
@@ -134,12 +134,12 @@ Partial Public Class VELROTEC_FORMS_17
                             ' single-phase radial sockets.
                             If IsNumeric(d1.kind) Then
                                 If d1.type = 1 And CDbl(d1.kind) >= 2 And CDbl(d1.kind) <= 7 Then RadialSocketsCount += 1
-                            ElseIf d1.type = 1 AndAlso Not d1.TypeElement.RingCircuit AndAlso d1.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Φωτισμός Then
+                            ElseIf d1.type = 1 AndAlso Not d1.TypeElement.RingCircuit AndAlso d1.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                                 RadialSocketsCount += 1
                             End If
                             If d1.type = 3 And d1.kind = "9" Then
                                 ThreePhSocketsCount += 1
-                            ElseIf d1.type = 3 AndAlso Not d1.TypeElement.RingCircuit AndAlso d1.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Φωτισμός Then
+                            ElseIf d1.type = 3 AndAlso Not d1.TypeElement.RingCircuit AndAlso d1.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                                 ThreePhSocketsCount += 1
                             End If
 
@@ -201,12 +201,12 @@ Partial Public Class VELROTEC_FORMS_17
                             If d1.type = 1 And d1.kind = "1" Then RingSocketsCount += 1
                             If IsNumeric(d1.kind) Then
                                 If d1.type = 1 And CDbl(d1.kind) >= 2 And CDbl(d1.kind) <= 7 Then RadialSocketsCount += 1
-                            ElseIf d1.type = 1 AndAlso Not d1.TypeElement.RingCircuit AndAlso d1.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Φωτισμός Then
+                            ElseIf d1.type = 1 AndAlso Not d1.TypeElement.RingCircuit AndAlso d1.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                                 RadialSocketsCount += 1
                             End If
                             If d1.type = 3 And d1.kind = "9" Then
                                 ThreePhSocketsCount += 1
-                            ElseIf d1.type = 3 AndAlso Not d1.TypeElement.RingCircuit AndAlso d1.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Φωτισμός Then
+                            ElseIf d1.type = 3 AndAlso Not d1.TypeElement.RingCircuit AndAlso d1.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                                 ThreePhSocketsCount += 1
                             End If
 

@@ -354,7 +354,7 @@ Partial Public Class editsupply
             ' of 10000 s or more is shown as not operating and fails, because it exceeds 5 s.
             Dim fuseTime As Double = getTimeAtFaultByCurve(hvDevice, faultCT, 1, fuseCurve, ds, False, False, 0,
                                                            Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.TotalClearing,
-                                                           GlobalData.EnumCurvePurpose.Normal)
+                                                           GlobalData.EnumCurvePurpose.None)
             ' The check counts only when the curve returned a positive time.
             lvCheck.Checked = (fuseTime > 0)
             lvCheck.Fails = (fuseTime > 5)
@@ -387,7 +387,7 @@ Partial Public Class editsupply
             Dim inrushCT As Double = ratedPrimary * inrushMultiplier / ratio
             Dim preArcTime As Double = getTimeAtFaultByCurve(hvDevice, inrushCT, 1, fuseCurve, ds, False, False, 0,
                                                              Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.PreArcing,
-                                                             GlobalData.EnumCurvePurpose.Normal)
+                                                             GlobalData.EnumCurvePurpose.None)
             inrushCheck.Checked = (preArcTime > 0)
             ' The check fails only if the fuse starts melting within the inrush duration. A
             ' non-positive time is left unjudged, and a "does not operate" time passes.

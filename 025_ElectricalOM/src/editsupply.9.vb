@@ -364,8 +364,8 @@ Partial Public Class editsupply
                     Dim temp_db As db = supply.Nodes(0)
                     Dim switchoff_time As Double = temp_db.getRCDTimeForMainEarthConductorAdiabaticCheck(ComboBox2.SelectedIndex = 1, True)
                     t = Electrical2OMeditionPDFunctions.getTimeAtFaultByCurve(temp_db.DeviceInSC, I, 1, temp_db.TimeAmperesCurve, temp_db.DeviceSettings, True, True, 0,
-                                                                              Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Normal,
-                                                                              ElectricalOMCommon.GlobalData.EnumCurvePurpose.AdiabaticCheck)
+                                                                              Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Calc,
+                                                                              ElectricalOMCommon.GlobalData.EnumCurvePurpose.Withstand)
                     ' A positive RCD switch-off time caps the device curve time.
                     If switchoff_time > 0 Then
                         t = Math.Min(t, switchoff_time)

@@ -487,7 +487,7 @@ Partial Public Class main
 
             ' RegTxt is left unchanged when the regulation is not BS7671 and no 18th edition
             ' applies.
-            If Options.Regulation() = GlobalData.EnumRegulation.BS7671 Then
+            If Options.Regulation() = GlobalData.EnumRegulation._16th Then
                 RegTxt = "BS7671"
             Else
                 If GlobalData.IsAny18thEdition() Then RegTxt = "BS7671:2018"

@@ -441,7 +441,7 @@ Partial Public Class main
                 ' without an external relay, settings are replaced under the condition below. The
                 ' cached curve is dropped so it does not keep reflecting the old settings.
                 If _allow_fix_devices Then
-                    If sup.UseEACProtection AndAlso sup.EACProtectionDeviceIn.HasSettings AndAlso sup.EACProtectionDeviceIn.DeviceFamelyParent.DeviceType.Type <> ElectricalOMCommon.DeviceType.EnumDeviceInType.CircuitBreakerWithExternalRelay Then
+                    If sup.UseEACProtection AndAlso sup.EACProtectionDeviceIn.HasSettings AndAlso sup.EACProtectionDeviceIn.DeviceFamelyParent.DeviceType.Type <> ElectricalOMCommon.DeviceType.EnumDeviceInType.Relay Then
                         If Not sup.EACdeviceSettings Is Nothing AndAlso sup.EACdeviceSettings.Count > 0 AndAlso
                                 Not sup.EACProtectionDeviceIn.Settings Is Nothing AndAlso sup.EACProtectionDeviceIn.Settings.Count > 0 AndAlso
                                 (sup.EACProtectionDeviceIn.version > 0 AndAlso (sup.EACProtectionDeviceIn.version > ActiveSupply.EACdeviceSettings(0).version) OrElse
@@ -449,7 +449,7 @@ Partial Public Class main
                             sup.EACdeviceSettings = DeviceSettingContainer.Fix(sup.EACdeviceSettings)
                             sup._BackUpTimeAmperesCurve = Nothing
                         End If
-                    ElseIf sup.UseEACProtection AndAlso sup.EACProtectionDeviceIn.DeviceFamelyParent.DeviceType.Type = ElectricalOMCommon.DeviceType.EnumDeviceInType.CircuitBreakerWithExternalRelay Then
+                    ElseIf sup.UseEACProtection AndAlso sup.EACProtectionDeviceIn.DeviceFamelyParent.DeviceType.Type = ElectricalOMCommon.DeviceType.EnumDeviceInType.Relay Then
                         ' For breakers with an external relay, the cached phase and earth curves
                         ' are dropped only when ApplyRelayDetailsForUpdate returns True.
                         If ApplyRelayDetailsForUpdate(sup.EACdeviceSettings, sup.Text) Then
@@ -458,7 +458,7 @@ Partial Public Class main
                         End If
                     End If
 
-                    If sup.UseHVProtection AndAlso sup.HVProtectionDeviceIn.DeviceFamelyParent.DeviceType.Type = ElectricalOMCommon.DeviceType.EnumDeviceInType.CircuitBreakerWithExternalRelay Then
+                    If sup.UseHVProtection AndAlso sup.HVProtectionDeviceIn.DeviceFamelyParent.DeviceType.Type = ElectricalOMCommon.DeviceType.EnumDeviceInType.Relay Then
                         If ApplyRelayDetailsForUpdate(sup.HVdeviceSettings, sup.Text) Then
                             sup._HVTimeAmperesCurve = Nothing
                             sup._HVTimeAmperesCurveEarth = Nothing
@@ -782,7 +782,7 @@ Partial Public Class main
                                 ' Parallel gL fuses count as one device of count × rating ×
                                 ' derating, so 2 fuses of 40 A with derating 0.9 give 72 A. A
                                 ' device with settings uses its Ir instead.
-                                If devIn.DeviceFamelyType = EnumDeviceInType.Fuse Then
+                                If devIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                                     If ActiveSupply.HVParallelProtection > 1 Then
                                         iir *= ActiveSupply.HVParallelProtection * ActiveSupply.HVParallelProtectionDerating
                                     End If
@@ -1167,7 +1167,7 @@ Partial Public Class main
                                                 Dim devIn As DeviceIn = CurrSupply.HVProtectionDeviceIn
                                                 If Not devIn Is Nothing Then
                                                     Dim iir = devIn.Rating
-                                                    If devIn.DeviceFamelyType = EnumDeviceInType.Fuse Then
+                                                    If devIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                                                         If CurrSupply.HVParallelProtection > 1 Then
                                                             iir *= CurrSupply.HVParallelProtection * CurrSupply.HVParallelProtectionDerating
                                                         End If
@@ -1233,7 +1233,7 @@ Partial Public Class main
                                 Dim main_earth_timeforAdiabaticCheck As Double = 0
                                 Dim main_earth_ZsIefMin_RCD As Double = main_earth_adiabatic.getRCDTimeForMainEarthConductorAdiabaticCheck(CurrSupply.systima_paroxis_index = 1, True)
 
-                                main_earth_timeforAdiabaticCheck = Electrical2OMeditionPDFunctions.getTimeAtFaultByCurve(main_earth_adiabatic.DeviceInSC, main_earth_ZsIefMin, 1, main_earth_adiabatic.TimeAmperesCurve, main_earth_adiabatic.DeviceSettings, True, True, ActiveSupply.GetHVtoLVVoltageMultipier, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Normal, GlobalData.EnumCurvePurpose.EarthFault)
+                                main_earth_timeforAdiabaticCheck = Electrical2OMeditionPDFunctions.getTimeAtFaultByCurve(main_earth_adiabatic.DeviceInSC, main_earth_ZsIefMin, 1, main_earth_adiabatic.TimeAmperesCurve, main_earth_adiabatic.DeviceSettings, True, True, ActiveSupply.GetHVtoLVVoltageMultipier, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Calc, GlobalData.EnumCurvePurpose.EarthFault)
                                 ' An RCD time of 0 or less means no RCD applies, so the curve time
                                 ' stands.
                                 If main_earth_ZsIefMin_RCD > 0 Then main_earth_timeforAdiabaticCheck = Math.Min(main_earth_timeforAdiabaticCheck, main_earth_ZsIefMin_RCD)

@@ -47,7 +47,7 @@ motorUsage As Integer)
         Dim df15main As Double = 1
         Dim df16main As Double = 1
         Dim test = DiversityTemplate.TableH2(db.PremisesSettings.PremisesType)
-        Dim b_is_industrial As Boolean = db.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.Βιομηχανία
+        Dim b_is_industrial As Boolean = db.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.IndustrialInstallation
         ' With no table for this premises type every factor stays 1.
         If test IsNot Nothing Then
             ' Each table row is one load category. Column 0 is for the largest circuit, column 1

@@ -488,21 +488,21 @@ end_it:
         If Is16thEdition() Then
             s = "BS 7671 - 16th Edition" & local
         Else
-            If Options.Regulation() = GlobalData.EnumRegulation.BS7671_2008 Then
+            If Options.Regulation() = GlobalData.EnumRegulation._17th Then
                 s = "BS 7671:2008 + A3:2015" & local
-            ElseIf Options.Regulation() = GlobalData.EnumRegulation.BS7671_2018 Then
+            ElseIf Options.Regulation() = GlobalData.EnumRegulation._18th Then
                 s = "BS 7671:2018 + A3:2024" & local
-            ElseIf Options.Regulation() = GlobalData.EnumRegulation.BS7671_2018_2026 Then
+            ElseIf Options.Regulation() = GlobalData.EnumRegulation._18th2026 Then
                 s = "BS 7671:2018 + A4:2026" & local
             ElseIf GlobalData.IsASNZS3000() Then
                 s = If(GlobalData.ASNZSNewZealand, "AS/NZS 3000:2018 + A3:2023, AS/NZS 3008.1.2:2017 (New Zealand)", "AS/NZS 3000:2018 + A3:2023, AS/NZS 3008.1.1:2025")
-            ElseIf Options.Regulation() = GlobalData.EnumRegulation.IEC60364 Then
+            ElseIf Options.Regulation() = GlobalData.EnumRegulation._IEC60364 Then
                 If GlobalData.IndiaVersion Then
                     s = "IEC 60364 India NEC"
                 Else
                     s = "IEC 60364"
                 End If
-            ElseIf Options.Regulation() = GlobalData.EnumRegulation.NECUSA Then
+            ElseIf Options.Regulation() = GlobalData.EnumRegulation._NEC_USA Then
                 s = "NEC USA"
             Else
                 s = "BS 7671"
@@ -512,7 +512,7 @@ end_it:
     End Function
 
     Public Function Is16thEdition() As Boolean
-        Return Options.Regulation() = GlobalData.EnumRegulation.BS7671
+        Return Options.Regulation() = GlobalData.EnumRegulation._16th
     End Function
 
 

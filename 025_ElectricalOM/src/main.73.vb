@@ -162,7 +162,7 @@ Partial Public Class main
                 ptext = New vdMText(_schematics_control.ActiveDoc, db.Description & vbCrLf & "Page: " & page, rect.BoundingBox.UpperLeft + New MiviTro.Geometry.gPoint(2, -3), 1)
             Else
                 ptext = New vdMText(_schematics_control.ActiveDoc, db.Description & vbCrLf & "Page: " & page, rect.BoundingBox.Max - New MiviTro.Geometry.gPoint(2, 3), 1)
-                ptext.HorJustify = VdConstHorJust.VdHorRight
+                ptext.HorJustify = VdConstHorJust.VdTextHorRight
             End If
         Else
             If labelOpposite Then

@@ -188,14 +188,14 @@ Partial Public Class main
         Try
 
             'Make active supply if not existing (see command) to prevent errors when adding elements
-            If func = PlanCommon.EnumPlanAddFunctions.AddSecondarySuppyPanel Or func = PlanCommon.EnumPlanAddFunctions.Add1phSecondaryPanel Then
+            If func = PlanCommon.EnumPlanAddFunctions.AddSource1phDb Or func = PlanCommon.EnumPlanAddFunctions.AddSource1phSwb Then
                 If ActiveSupply Is Nothing Then
                     SPNToolStripMenuItem1_Click(Plan, Nothing)
                 Else
                     TreeView1.SelectedNode = ActiveSupply
                 End If
                 args(0) = TreeView1.SelectedNode
-            ElseIf func = PlanCommon.EnumPlanAddFunctions.AddSecondaryPanel Or func = PlanCommon.EnumPlanAddFunctions.Add3phSecondaryPanel Then
+            ElseIf func = PlanCommon.EnumPlanAddFunctions.AddSource3phDb Or func = PlanCommon.EnumPlanAddFunctions.AddSource3phSwb Then
                 If ActiveSupply Is Nothing Then
                     TPNToolStripMenuItem1_Click(Plan, Nothing)
                 Else
@@ -206,27 +206,27 @@ Partial Public Class main
 
             ' This chain runs after the block above. The secondary functions therefore reach it
             ' with args(0) already pointing at the active or new supply.
-            If func = PlanCommon.EnumPlanAddFunctions.AddPrimaryPanel Or func = PlanCommon.EnumPlanAddFunctions.AddSecondaryPanel Then
+            If func = PlanCommon.EnumPlanAddFunctions.Add3phDb Or func = PlanCommon.EnumPlanAddFunctions.AddSource3phDb Then
                 Dim _db As TreeNode = args(0)
                 TreeView1.SelectedNode = _db
                 TPNToolStripMenuItem_Click(Plan, Nothing)
                 res = {TreeView1.SelectedNode}
-            ElseIf func = PlanCommon.EnumPlanAddFunctions.AddPrimarySuppyPanel Or func = PlanCommon.EnumPlanAddFunctions.AddSecondarySuppyPanel Then
+            ElseIf func = PlanCommon.EnumPlanAddFunctions.Add1phDb Or func = PlanCommon.EnumPlanAddFunctions.AddSource1phDb Then
                 Dim _db As TreeNode = args(0)
                 TreeView1.SelectedNode = _db
                 SPNToolStripMenuItem_Click(Plan, Nothing)
                 res = {TreeView1.SelectedNode}
-            ElseIf func = PlanCommon.EnumPlanAddFunctions.Add1phPrimaryPanel Or func = PlanCommon.EnumPlanAddFunctions.Add1phSecondaryPanel Then
+            ElseIf func = PlanCommon.EnumPlanAddFunctions.Add1PhSwb Or func = PlanCommon.EnumPlanAddFunctions.AddSource1phSwb Then
                 Dim _db As TreeNode = args(0)
                 TreeView1.SelectedNode = _db
                 SB1PhNToolStripMenuItem1_Click(Plan, Nothing)
                 res = {TreeView1.SelectedNode}
-            ElseIf func = PlanCommon.EnumPlanAddFunctions.Add3phPrimaryPanel Or func = PlanCommon.EnumPlanAddFunctions.Add3phSecondaryPanel Then
+            ElseIf func = PlanCommon.EnumPlanAddFunctions.Add3phSwb Or func = PlanCommon.EnumPlanAddFunctions.AddSource3phSwb Then
                 Dim _db As TreeNode = args(0)
                 TreeView1.SelectedNode = _db
                 SB3PhNToolStripMenuItem_Click(Plan, Nothing)
                 res = {TreeView1.SelectedNode}
-            ElseIf func = PlanCommon.EnumPlanAddFunctions.AddElement Then
+            ElseIf func = PlanCommon.EnumPlanAddFunctions.AddFC1ph Then
                 Dim _db As TreeNode = args(0)
                 TreeView1.SelectedNode = _db
                 ' SaveOutFC is True only while the element is added. Afterwards it is left False,
@@ -235,7 +235,7 @@ Partial Public Class main
                 SinglePhElementToolStripMenuItem_Click(Plan, Nothing)
                 SaveOutFC = False
                 res = {TreeView1.SelectedNode}
-            ElseIf func = PlanCommon.EnumPlanAddFunctions.Add3phElement Then
+            ElseIf func = PlanCommon.EnumPlanAddFunctions.AddFC3ph Then
                 Dim _db As TreeNode = args(0)
                 TreeView1.SelectedNode = _db
                 SaveOutFC = True

@@ -270,7 +270,7 @@ Partial Public Class main
                 Dim Area As Double = 0
                 Dim Units As Double = 0
                 For Each lError In UniqueTypesPerLevel(sLevel)(sLevelType)
-                    If (lError.DensityMethod = SpaceRow.EnumDensityMethod.Area) Then
+                    If (lError.DensityMethod = SpaceRow.EnumDensityMethod.WattPerM2) Then
                         ' Area rows under one description key keep only the largest area, not
                         ' the sum. For example, rows of 40 and 60 count as 60. Unit rows are
                         ' summed instead.
@@ -298,9 +298,9 @@ Partial Public Class main
                     ' yields Infinity or NaN.
                     NewLoadDensitySummary.TotalDensitykWatts += (l.W / l.Diversity / 1000)
                     NewLoadDensitySummary.TotalDensityDiversifiedkWatts += (l.W / 1000)
-                    If l.DensityMethod = SpaceRow.EnumDensityMethod.Area Then
+                    If l.DensityMethod = SpaceRow.EnumDensityMethod.WattPerM2 Then
                         NewLoadDensitySummary.TotalDensityArea += l.Density
-                    ElseIf (l.DensityMethod = SpaceRow.EnumDensityMethod.Units) Then
+                    ElseIf (l.DensityMethod = SpaceRow.EnumDensityMethod.Unit) Then
                         NewLoadDensitySummary.TotalDensityUnits += l.Density
                     End If
                     ' Acos needs pf between -1 and 1, or the result is NaN. The current is
@@ -360,7 +360,7 @@ Partial Public Class main
                             floorTypeSumm(r.Level).Add(r.DescriptionKey, New LoadDensitySummry)
                         End If
                         floorTypeSumm(r.Level).Item(r.DescriptionKey).LoadDensities.Add(r)
-                        If r.DensityMethod = SpaceRow.EnumDensityMethod.Area Then
+                        If r.DensityMethod = SpaceRow.EnumDensityMethod.WattPerM2 Then
                             ' Unlike ProjectLoadDensitiesObs, every area row is summed here,
                             ' so rows of 40 and 60 give 100.
                             floorSumm(r.Level).TotalArea += r.AreaOrUnits
@@ -382,9 +382,9 @@ Partial Public Class main
                     TypeProp2.Density += r.Density
                     FloorSumm2.TotalDensitykWatts += (r.W / r.Diversity / 1000)
                     FloorSumm2.TotalDensityDiversifiedkWatts += (r.W / 1000)
-                    If r.DensityMethod = SpaceRow.EnumDensityMethod.Area Then
+                    If r.DensityMethod = SpaceRow.EnumDensityMethod.WattPerM2 Then
                         FloorSumm2.TotalDensityArea += r.Density
-                    ElseIf r.DensityMethod = SpaceRow.EnumDensityMethod.Units Then
+                    ElseIf r.DensityMethod = SpaceRow.EnumDensityMethod.Unit Then
                         FloorSumm2.TotalDensityUnits += r.Density
                     End If
                     Dim TheAngle As Double = Math.Acos(r.pf)

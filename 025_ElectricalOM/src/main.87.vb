@@ -408,14 +408,14 @@ Partial Public Class main
             _tmp_tree_options = New List(Of element.ShowOptions)
 
             With _tmp_tree_options
-                If ShowDBToolStripMenuItem.Checked Then .Add(element.ShowOptions.SwitchboardDBInfo)
-                If ShowCableSizesToolStripMenuItem.Checked Then .Add(element.ShowOptions.CableSize)
-                If ShowProtectiveDevicesToolStripMenuItem.Checked Then .Add(element.ShowOptions.ProtectiveDevice)
-                If DisplayRevitIDToolStripMenuItem.Checked Then .Add(element.ShowOptions.RevitID)
-                If ShowEquipmentTagToolStripMenuItem.Checked Then .Add(element.ShowOptions.EquipmentTag)
+                If ShowDBToolStripMenuItem.Checked Then .Add(element.ShowOptions.show_db_loadtypes)
+                If ShowCableSizesToolStripMenuItem.Checked Then .Add(element.ShowOptions.show_cable)
+                If ShowProtectiveDevicesToolStripMenuItem.Checked Then .Add(element.ShowOptions.show_device)
+                If DisplayRevitIDToolStripMenuItem.Checked Then .Add(element.ShowOptions.show_revit_id)
+                If ShowEquipmentTagToolStripMenuItem.Checked Then .Add(element.ShowOptions.show_equipment_tag)
                 ' ShowStatusToolStripMenuItem is checked for Nothing before use, unlike the other
                 ' menu items.
-                If Not ShowStatusToolStripMenuItem Is Nothing AndAlso ShowStatusToolStripMenuItem.Checked Then .Add(element.ShowOptions.Status)
+                If Not ShowStatusToolStripMenuItem Is Nothing AndAlso ShowStatusToolStripMenuItem.Checked Then .Add(element.ShowOptions.show_status)
             End With
         End If
 

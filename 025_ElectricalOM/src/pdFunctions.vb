@@ -259,9 +259,9 @@ Module pdFunctions
             Dim discriRes As Discrimination.DiscriminationResult = Discrimination.CheckDiscrimination(DownstreamCurve, UpstreamCurve, Discrimination.EnumDiscriminationType.CurrentDiscrimination, maxIsc)
             If discriRes Is Nothing Then
                 Return False
-            ElseIf discriRes.Result = Discrimination.DiscriminationResult.EnumDiscriminationResult.NOT_OK Then
+            ElseIf discriRes.Result = Discrimination.DiscriminationResult.EnumDiscriminationResult.NoDiscrimination Then
                 Return False
-            ElseIf discriRes.Result = Discrimination.DiscriminationResult.EnumDiscriminationResult.DISCRIMINATED Then
+            ElseIf discriRes.Result = Discrimination.DiscriminationResult.EnumDiscriminationResult.FullDiscrimination Then
                 ' A DISCRIMINATED result still fails when any intersection lies at or below
                 ' maxIsc, because the curves then cross within the reachable fault range.
                 If discriRes.IntersectionPointValues IsNot Nothing Then
@@ -729,7 +729,7 @@ Module pdFunctions
         Dim UsedBetweenBreakersTable As Boolean = True
 
         ' A downstream RCD always ends the check with Nothing.
-        If DownStream._DeviceInSCTmp.DeviceFamelyType = DeviceType.EnumDeviceInType._RCD Then Return Nothing
+        If DownStream._DeviceInSCTmp.DeviceFamelyType = DeviceType.EnumDeviceInType.RCD Then Return Nothing
 
         Dim UpStreamDeviceInTcc As TimeAmparesCurve = Nothing
         Dim UpStreamDeviceInSettings As List(Of DeviceIn.DeviceSettingContainer) = Nothing
@@ -878,7 +878,7 @@ Module pdFunctions
 
         If upStream.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.load Then
             Dim UpStreamDb As db = CType(upStream, db)
-            If UpStreamDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType._RCD Then Return Nothing
+            If UpStreamDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.RCD Then Return Nothing
             Manufact1 = UpStreamDeviceIn.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name
             If UpStreamDeviceIn.IsGeneric And UpStreamDeviceIn.DeviceFamelyType <> DeviceType.EnumDeviceInType.Fuse Then
                 BlockCauseForNoResultsByGeneric = True
@@ -886,7 +886,7 @@ Module pdFunctions
         ElseIf upStream.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply Then
             Dim supp As supply = CType(upStream, supply)
             If supp.UseEACProtection Then
-                If supp.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType._RCD Then Return Nothing
+                If supp.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.RCD Then Return Nothing
                 If supp.EACProtectionDeviceIn.DeviceFamelyType <> DeviceType.EnumDeviceInType.Fuse AndAlso supp.EACProtectionDeviceIn.IsGeneric Then
                     BlockCauseForNoResultsByGeneric = True
                 End If

@@ -84,9 +84,9 @@ Public Class RegulationTips
         ElseIf CoreRegulation = EnumCoreRegulation.CYP_IEC_60364 Then
             Me.Text = "Information"
         ElseIf Electrical2OMeditionFunctions.lang = "_en" Then
-            If Regulation = EnumRegulation.BS7671_2018_A3_2024 Then
+            If Regulation = EnumRegulation._18th Then
                 Me.Text = "Regulations information BS 7671:2018 + A3:2024"
-            ElseIf Regulation = EnumRegulation.BS7671_2018_A4_2026 Then
+            ElseIf Regulation = EnumRegulation._18th2026 Then
                 Me.Text = "Regulations information BS 7671:2018 + A4:2026"
             Else
                 ' Any English edition other than A3:2024 or A4:2026 gets the 2008 caption.
@@ -146,7 +146,7 @@ Public Class RegulationTips
         ElseIf Me.For433_2 Then
             Me.TabControl1.TabPages.Add(Me.TabPage433_2)
         ElseIf Me.For434_2 Then
-            If Regulation = EnumRegulation.BS7671_2018_A4_2026 Then
+            If Regulation = EnumRegulation._18th2026 Then
                 Me.TabControl1.TabPages.Add(Me.TabPage434_2_AMD4_26)
             Else
                 Me.TabControl1.TabPages.Add(Me.TabPage434_2)
@@ -161,18 +161,18 @@ Public Class RegulationTips
                 ElseIf Reg = load_data.InstallationMethodComplyEnum.R_522_6_202 Then
                     ' Under A4:2026 the AMD4 pages are used, and every other edition gets the
                     ' older page.
-                    If Regulation = EnumRegulation.BS7671_2018_A4_2026 Then
+                    If Regulation = EnumRegulation._18th2026 Then
                         Me.TabControl1.TabPages.Add(Me.TabPage522_6_202_AMD4_26)
                     Else
                         Me.TabControl1.TabPages.Add(Me.TabPage522_6_202)
                     End If
                 ElseIf Reg = load_data.InstallationMethodComplyEnum.R_522_6_203 Then
                     ' Under A4:2026 there is no 522.6.203 page, so that entry is skipped.
-                    If Regulation <> EnumRegulation.BS7671_2018_A4_2026 Then
+                    If Regulation <> EnumRegulation._18th2026 Then
                         Me.TabControl1.TabPages.Add(Me.TabPage522_6_203)
                     End If
                 ElseIf Reg = load_data.InstallationMethodComplyEnum.R_522_6_204 Then
-                    If Regulation = EnumRegulation.BS7671_2018_A4_2026 Then
+                    If Regulation = EnumRegulation._18th2026 Then
                         Me.TabControl1.TabPages.Add(Me.TabPage522_6_204_AMD4_26)
                     Else
                         Me.TabControl1.TabPages.Add(Me.TabPage522_6_204)
