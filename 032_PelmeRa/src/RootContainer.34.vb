@@ -323,7 +323,7 @@ Partial Public Class RootContainer
         Dim _here As SwitchBoardOM = _tie.EndA.ActiveSwitchboard
         _upright = _is_upright(_here)
         ' Example: EndA's board at (10, 5) and EndB's at (30, 5) give (20, 0).
-        Return (_tie.EndB.ActiveSwitchboard)._point(False) - _here._point(False)
+        Return (_tie.EndB.ActiveSwitchboard).Indexer(False) - _here.Indexer(False)
     End Function
 
     'the layer-1 switchboard whose section model holds _tie's end, _section_is_a is which end it holds
@@ -371,7 +371,7 @@ Partial Public Class RootContainer
                 ' the offset and a section on EndB to EndA's point plus it. Example: offset (20,
                 ' 0), section on EndB, EndA at (100, 50): the target is (120, 50), and the move is
                 ' the target less the section's current point.
-                Dim _move As gPoint = (If(_section_is_a, _other_layer_1._point(False) - _place.Offset, _other_layer_1._point(False) + _place.Offset)) - _layer_1._point(False)
+                Dim _move As gPoint = (If(_section_is_a, _other_layer_1.Indexer(False) - _place.Offset, _other_layer_1.Indexer(False) + _place.Offset)) - _layer_1.Indexer(False)
                 ' A move under 0.001 on both axes is skipped.
                 If Math.Abs(_move.x) > 0.001 OrElse Math.Abs(_move.y) > 0.001 Then _move_board(_layer_1, _move)
             Else

@@ -462,7 +462,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             If TypeOf Me Is Primitives.FeederOM Then
                 CType(Group, Primitives.CircuitOM).ReapplyReceiver()
             Else
-                LayoutDependentReceiver(Group(Group.List.IndexOf(Me)))
+                LayoutDependentReceiver(Group.Orientation(Group.List.IndexOf(Me)))
             End If
         End If
     End Sub
@@ -1897,7 +1897,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         Return CType(TreeNode, element).CableLabelForSchematic
     End Function
     Public Sub _CableSymbolization()
-        Internal._conductor_label_q(CableSymbolizationString, CType(TreeNode, element).conductor_Block)
+        Internal._conductor_label_q(CableSymbolizationString, CType(TreeNode, element).get_conductor_Block())
     End Sub
     ''' <summary>
     ''' redraw and for_refresh do not change what this method does.

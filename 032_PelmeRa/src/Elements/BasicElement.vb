@@ -369,7 +369,7 @@ Namespace Elements
         End Set
     End Property
 
-    Public Overridable Property BoundingBox As Box
+    Public Overrides Property BoundingBox As Box
         Get
             ' These figure types report their own layout box. The setter discards the value.
             If TypeOf Graphic Is FinalCircuit Then

@@ -174,6 +174,17 @@ Namespace Elements
         End Function
 
 
+        ''' <summary>
+        ''' A bare hierarchy node has no figure and so no box; BasicElement gives its figure's.
+        ''' </summary>
+        Public Overridable Property BoundingBox As MiviTro.Geometry.Box Implements ComparableBaseOM.BoundingBox
+            Get
+                Return Nothing
+            End Get
+            Set(value As MiviTro.Geometry.Box)
+            End Set
+        End Property
+
         Public Overridable Property _undo_active As Boolean Implements ComparableBaseOM._undo_active
             Get
                 ' Undo tracking stays off while the root container is deserializing.

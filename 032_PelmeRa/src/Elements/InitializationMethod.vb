@@ -6,5 +6,7 @@ Namespace Elements
 Public Enum InitializationMethod
     Normal = 0
     ForUndo = -1
+    ' A copy made for a new supply (clone_for_new_supply): built as Normal is.
+    FromCloning = 1
 End Enum
 End Namespace

@@ -504,7 +504,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 #End Region
 #Region "Implementation FigureOM"
 
-    Public Property vdGroup As MiviTro.Professional.vdPrimaries.vdGroup
+    Public Property vdGroup As MiviTro.Professional.vdPrimaries.vdGroup Implements GroupOM.vdGroup
         Get
             Return Nothing
         End Get
@@ -674,7 +674,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
         If Me.Group IsNot Nothing Then
 
             ' The receiver is taken from this group's own slot in its parent's list.
-            Me.LayoutDependentReceiver(Me.Group(Me.Group.List.IndexOf(Me)))
+            Me.LayoutDependentReceiver(Me.Group.Orientation(Me.Group.List.IndexOf(Me)))
 
             Me.Update()
 

@@ -42,7 +42,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
                 Dim _internal_index As UInt32 = Me._internal_index(_index)
                 Dim _side As VDFTypes.FeederSide = Me._side(_index)
 
-                Internal._db_cable_change(_element.CableLabelForSchematic, _element.conductor_Block, _internal_index, _side)
+                Internal._db_cable_change(_element.CableLabelForSchematic, _element.get_conductor_Block(), _internal_index, _side)
 
             End If
 
@@ -75,7 +75,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
                                             Dim _side As VDFTypes.FeederSide = Me._side(_index)
 
                                             Dim _db_tree_node As DistributionBoard = _sb.Switchboards(i).TreeNode
-                                            Internal._db_cable_change(_db_tree_node.CableLabelForSchematic, CType(_db_tree_node, element).conductor_Block, _internal_index, _side)
+                                            Internal._db_cable_change(_db_tree_node.CableLabelForSchematic, CType(_db_tree_node, element).get_conductor_Block(), _internal_index, _side)
 
                                             ' The first qualifying switchboard supplies the label.
                                             ' This leaves only the inner loop, and the remaining
@@ -103,7 +103,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
                     End If
                     If _include_in_list Then
                         Dim _db_node As DistributionBoard = _sb.Switchboards(i).TreeNode
-                        _sb.Internal._conductor_label_q(i, _db_node.CableLabelForSchematic, CType(_db_node, element).conductor_Block)
+                        _sb.Internal._conductor_label_q(i, _db_node.CableLabelForSchematic, CType(_db_node, element).get_conductor_Block())
                     End If
                 End If
 
@@ -169,7 +169,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
 #End Region
 
 #Region "Overrides"
-    Public Overridable WriteOnly Property Modules As Object
+    Public Overridable WriteOnly Property Modules As Object Implements GroupOM.Modules
         Set(value As Object)
             ' Resize comes first so the labels are rebuilt for the new module count.
             Me.Resize(value)

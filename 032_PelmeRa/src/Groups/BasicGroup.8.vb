@@ -450,12 +450,12 @@ Namespace Groups
             _check_undo_panels()
             __panels = Nothing
         End Sub
-        Public ReadOnly Property _panels As Object()
+        Public ReadOnly Property _panels As Object() Implements GroupOM._panels
             Get
                 Return __panels
             End Get
         End Property
-        Public Property _panels_information As PanelsInformation
+        Public Property _panels_information As PanelsInformation Implements GroupOM._panels_information
             Get
                 Return Me.__panels_information
             End Get

@@ -27,7 +27,7 @@ Namespace Layouts
             Dim _g = _effective_group()
             If Not TypeOf _g Is SingleSourceOM Then
                 Dim _s = _g._side(_g._index_of(Me))
-                If Not T1.GetType() Is _g(_s).GetType() Then
+                If Not T1.GetType() Is _g.Orientation(_s).GetType() Then
                     _g._make_orientation_same(Me, _s = FeederSide.Two, True)
                 End If
             End If

@@ -574,7 +574,7 @@ Namespace Layouts
 
                 Dim _key As PaddingKey = Me._retrieve_key(_group)
 
-                Dim _t As Relative = _group(_group._side(_group._index_of(Me)))
+                Dim _t As Relative = _group.Orientation(_group._side(_group._index_of(Me)))
 
                 If Not Me._pad_for_copy Is Nothing And Not _key Is Nothing Then
 

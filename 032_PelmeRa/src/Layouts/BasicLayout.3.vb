@@ -48,7 +48,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, New, Feede
 
 #Region "Modified Position Properties - Section Padding"
 
- Private Property _pX As Double Implements LayoutOM.PositionX
+ Public Property PositionX As Double Implements LayoutOM.PositionX
   Set(value As Double)
    ' An undo step is recorded only on a real change, so setting the same position again adds none.
    If value <> pX Then
@@ -61,7 +61,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, New, Feede
   End Get
  End Property
 
- Private Property _pY As Double Implements LayoutOM.PositionY
+ Public Property PositionY As Double Implements LayoutOM.PositionY
   Set(value As Double)
    If value <> pY Then
     _check_undo()

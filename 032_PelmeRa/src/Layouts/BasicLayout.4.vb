@@ -18,7 +18,7 @@ Namespace Layouts
                 Dim key As PaddingKey = _retrieve_key(_supply, _index)
                 If Not key Is Nothing Then
                     _check_undo()
-                    Dim _side As Algo.Relative = _supply(Fix(_supply._side(_index)))
+                    Dim _side As Algo.Relative = _supply.Orientation(Fix(_supply._side(_index)))
                     Dim pad As New MiviTro.Geometry.gPoint(Me._conductor_padding(key))
                     Dim new_pad As MiviTro.Geometry.gPoint = _corrected_conductor_padding_orientations(pad, _side)
                     With Me._conductor_padding(key)

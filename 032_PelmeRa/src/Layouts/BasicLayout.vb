@@ -25,6 +25,8 @@ Namespace Layouts
 	    Private _obtaining_all_dbs As Boolean
 	    Private _obtaining_all_dbs_for_supply_side_padding As Boolean
 	    Private _pad_for_copy As gPoint
+	    Private _pX As Double
+	    Private _pY As Double
 	    Private _prelayout_handler_after As _Layout
 	    Private _presentation_layer As MiviTro.Professional.vdPrimaries.vdLayer
 	    Protected _presentation_mode As Boolean

@@ -1556,7 +1556,7 @@ Namespace Layouts
 
             _check_undo()
 
-            Dim _rel As Algo.Relative = _supply(_side)
+            Dim _rel As Algo.Relative = _supply.Orientation(_side)
             Dim _rel12 As Algo.Cumulative = Algo._cumulative(_rel)
 
             Dim _disp As New gPoint

@@ -207,12 +207,12 @@ Partial Public Class SourceToGroup(Of SourceType As {Class, Primitives.FeederOM,
 #End Region
 
 #Region "Layout Methods"
-    Public Overridable Sub InstallDevice(ByVal device As VDF.ProtectiveDevice, ByVal _grip_selection() As Object)
+    Public Overridable Overloads Sub InstallDevice(ByVal device As VDF.ProtectiveDevice, ByVal _grip_selection() As Object)
         ' Only elements 1 and 2 of _grip_selection are read, and element 0 is ignored. This layout
         ' always uses index 0 and side One.
         MyBase.InstallDevice(device, _grip_selection(1), 0, FeederSide.One)
     End Sub
-    Public Overridable Sub InstallExternalDevice(ByVal device As VDF.ProtectiveDevice, ByVal _grip_selection() As Object)
+    Public Overridable Overloads Sub InstallExternalDevice(ByVal device As VDF.ProtectiveDevice, ByVal _grip_selection() As Object)
         MyBase.InstallExternalDevice(device, _grip_selection(1), FeederSide.One, 0)
     End Sub
     Public Overridable Sub _transfer_devices(ByVal _db As Primitives.GroupOM, ByVal _old_index As UInt32, ByVal _new_index As UInt32, ByVal _circuit As Primitives.CircuitOM, ByVal _placeholder As Boolean, ByVal _copy As Boolean)

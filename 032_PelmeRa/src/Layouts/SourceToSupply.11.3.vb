@@ -23,7 +23,7 @@ Namespace Layouts
 #End Region
 
 #Region "Modifiers cpd,rcd,omd"
-        Public Overridable Sub InstallExternalDevice(ByVal device As Device, ByVal index As Integer) Implements SwitchBoardOM.InstallExternalDevice
+        Public Overridable Overloads Sub InstallExternalDevice(ByVal device As Device, ByVal index As Integer) Implements SwitchBoardOM.InstallExternalDevice
             _check_undo()
             _InstallExternalDevice(device.Clone, index)
         End Sub

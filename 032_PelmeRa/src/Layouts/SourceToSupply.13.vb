@@ -202,7 +202,7 @@ Namespace Layouts
                         Dim _index As Integer = _active_supply_index._val
                         ' Supplies that are neither the next nor the previous one are addressed by
                         ' their position in the active supply index.
-                        Internal._conductor_label_q(_index, _q, CType(TreeNode, element).conductor_Block)
+                        Internal._conductor_label_q(_index, _q, CType(TreeNode, element).get_conductor_Block())
                     End If
                 End If
                 RefreshPlaceHoldersCableLabels()
@@ -222,7 +222,7 @@ Namespace Layouts
                         ' read, so the label reflects it.
                         CType(_switchboard.TreeNode, DistributionBoard).RefreshCableShortDescription()
                         Dim _b As String = CType(_switchboard.TreeNode, DistributionBoard).CableLabelForSchematic
-                        Internal._conductor_label_q(_i, _b, CType(_switchboard.TreeNode, DistributionBoard).conductor_Block)
+                        Internal._conductor_label_q(_i, _b, CType(_switchboard.TreeNode, DistributionBoard).get_conductor_Block())
                     End If
                 End If
             Next
@@ -240,7 +240,7 @@ Namespace Layouts
                         If _i >= 0 Then
                             CType(_switchboard.TreeNode, DistributionBoard).RefreshCableShortDescription()
                             Dim _b As String = CType(_switchboard.TreeNode, DistributionBoard).CableLabelForSchematic
-                            Internal._conductor_label_q(_i, _b, CType(_switchboard.TreeNode, DistributionBoard).conductor_Block)
+                            Internal._conductor_label_q(_i, _b, CType(_switchboard.TreeNode, DistributionBoard).get_conductor_Block())
 
                         End If
                     End If

@@ -226,7 +226,7 @@ Namespace Layouts
 
                 Dim fs As VDFTypes.FeederSide = group._side(group._index_of(_switchboards(_layout_manager_supply_index._val)))
 
-                If Not Me.T1.GetType Is group(fs).GetType Then
+                If Not Me.T1.GetType Is group.Orientation(fs).GetType Then
                     group._make_orientation_same(Me, fs = VDFTypes.FeederSide.Two, False)
                 End If
 

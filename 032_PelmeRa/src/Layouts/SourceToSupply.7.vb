@@ -50,7 +50,7 @@ Namespace Layouts
                         If CType(
                             (_effective_supply IsNot Nothing AndAlso _condition_for_managed_conductors()), Boolean) _
                             Then
-                            _orientation = _effective_supply(_dummy_side).GetType()
+                            _orientation = _effective_supply.Orientation(_dummy_side).GetType()
                         Else
                             _orientation = Orientation2.GetType()
                         End If

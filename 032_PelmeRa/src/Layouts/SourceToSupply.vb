@@ -133,7 +133,7 @@ NEXT_ELEMENT:
         Public Function getClosedDBs() As List(Of ElectricalOMCommon.db) Implements Primitives.SwitchBoardOM.getClosedDBs
             Dim _l As New List(Of ElectricalOMCommon.db)
             If ActiveSwitchboard IsNot Nothing Then
-                For Each _sw As PelmeRa.SwitchBoardOM In ActiveSwitchboard.Switchboards
+                For Each _sw As PelmeRa.Primitives.SwitchBoardOM In ActiveSwitchboard.Switchboards
                     If _sw IsNot ActiveSwitchboard Then
                         ' Switchboards and Supplies are parallel by index. IndexOf returns the
                         ' first match, so a switchboard listed twice always maps to its first
@@ -174,7 +174,7 @@ NEXT_ELEMENT:
 
             Dim _r As New List(Of ElectricalOMCommon.db)
             If ActiveSwitchboard IsNot Nothing Then
-                For Each _sw As PelmeRa.SwitchBoardOM In ActiveSwitchboard.Switchboards
+                For Each _sw As PelmeRa.Primitives.SwitchBoardOM In ActiveSwitchboard.Switchboards
                     If _sw IsNot ActiveSwitchboard Then
                         Dim index_in_sb = ActiveSwitchboard.Switchboards.IndexOf(_sw)
                         If _sw.GetIsClosedSwitch(index_in_sb) Then
@@ -206,7 +206,7 @@ NEXT_ELEMENT:
         Public Function HasParallelActiveSource(active_source As supply) As Boolean Implements Primitives.SwitchBoardOM.HasParallelActiveSource
             Dim _l As New List(Of ElectricalOMCommon.db)
             If ActiveSwitchboard IsNot Nothing Then
-                For Each _sw As PelmeRa.SwitchBoardOM In ActiveSwitchboard.Switchboards
+                For Each _sw As PelmeRa.Primitives.SwitchBoardOM In ActiveSwitchboard.Switchboards
                     If _sw IsNot ActiveSwitchboard Then
                         Dim index_in_sb = ActiveSwitchboard.Switchboards.IndexOf(_sw)
 

@@ -12,14 +12,14 @@ Namespace Layouts
 
         'end of public layout manipulation--------------------------------------------------------------------------------------------------------------
 
-        Public Overridable Sub InstallDevice(ByVal device As VDFTypes.Device, ByVal _grip_selection() As Object)
+        Public Overridable Overloads Sub InstallDevice(ByVal device As VDFTypes.Device, ByVal _grip_selection() As Object)
             _check_undo()
             ' In a grip selection, element 1 is the combined way index and element 2 the position
             ' within the way; element 0 is not read here.
             Me._InstallDevice(device.Clone, _grip_selection(1))
         End Sub
 
-        Public Overridable Sub InstallExternalDevice(ByVal device As VDFTypes.Device, ByVal _grip_selection() As Object)
+        Public Overridable Overloads Sub InstallExternalDevice(ByVal device As VDFTypes.Device, ByVal _grip_selection() As Object)
             _check_undo()
             Me._InstallExternalDevice(device.Clone, _grip_selection(1))
         End Sub

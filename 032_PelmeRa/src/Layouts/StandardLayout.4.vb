@@ -76,10 +76,10 @@ Namespace Layouts
                             If .ref IsNot Nothing Then CType(.ref._group, CircuitOM)._recreate_db_labels()
                         End With
                     End If
-                    If TypeOf Ent Is LeveledFeeder Then
+                    If TypeOf Ent Is VDFTypes.LeveledFeeder Then
                         ' Lower levels are not figures on their own here, so they are moved along
                         ' with their leveled parent.
-                        Dim lst As List(Of LowerLeveledFeeder) = CType(DirectCast(Ent, LeveledFeeder).ref.Group, LeveledOM).LowerLevels
+                        Dim lst As List(Of LowerLeveledFeeder) = CType(DirectCast(Ent, VDFTypes.LeveledFeeder).ref.Group, LeveledOM).LowerLevels
                         If lst IsNot Nothing Then
                             For Each subject In lst
                                 subject.Transformby(M)
@@ -94,7 +94,7 @@ Namespace Layouts
             ' move Internal.
             If Not Entities.Contains(Internal) Then
                 _local.Add(Internal)
-                If TypeOf Internal Is LeveledFeeder Then
+                If TypeOf Internal Is VDFTypes.LeveledFeeder Then
                     For Each leveled_item As LowerLeveledFeeder In Internal.ref.Group.LowerLevels
                         _local.Add(leveled_item)
                     Next

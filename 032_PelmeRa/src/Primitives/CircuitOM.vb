@@ -185,7 +185,6 @@ Public Interface CircuitOM
     Sub _virtual_connect_handlers()
     Sub _virtual_disconnect_handlers()
     Sub AddFigures()
-    Property BoundingBox As Box
     WriteOnly Property c_Origin As gPoint
     Property Conductor(index As UInteger) As ConductorOM
     Property given_node_for_create_switchboard_for_supply As ElectricalOMCommon.Tree.TreeNode

@@ -10,6 +10,10 @@ Public Interface ComparableBaseOM
     Property _undo_active As Boolean
     Property coord As Elements.IntRef()
     ''' <summary>
+    ''' The box the orderings in Ordering.Compare sort by.
+    ''' </summary>
+    Property BoundingBox As MiviTro.Geometry.Box
+    ''' <summary>
     ''' A Sub taking a copy to mirror. It is not the DeviceManager _mirror function that returns a
     ''' Type.
     ''' </summary>

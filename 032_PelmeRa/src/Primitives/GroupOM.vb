@@ -215,5 +215,10 @@ Public Interface GroupOM
 
     Property Copying As Boolean
     Property Small3ph As Boolean
+    ' The board front view (033) and the layouts reach a group's panels, modules and figure group through here.
+    WriteOnly Property Modules As Object
+    Property vdGroup As MiviTro.Professional.vdPrimaries.vdGroup
+    ReadOnly Property _panels As Object()
+    Property _panels_information As Groups.PanelsInformation
 End Interface
 End Namespace

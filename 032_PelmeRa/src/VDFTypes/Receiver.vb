@@ -1726,7 +1726,7 @@ lpp:                If _element.Next Is Nothing Then Return _l
                 _incomer_cpd._pen_vdcolor = el.ExtendedTag.Internal._pen_vdcolor.Clone()
                 Return _incomer_cpd
             End If
-            Dim incomer_block_name As String = el.conductor_Block
+            Dim incomer_block_name As String = el.get_conductor_Block()
             If incomer_block_name IsNot Nothing Then
                 _incomer_cpd = New Incomer(incomer_block_name)
             End If
