@@ -186,9 +186,9 @@ Friend Class BoqFolderExportDialog
             For Each path In projectFiles
                 Dim relative = path
                 Try
-                    ' An invalid folder text can make GetRelativePath throw; the full path is then
+                    ' An invalid folder text can make the Uri throw; the full path is then
                     ' shown instead.
-                    relative = IO.Path.GetRelativePath(folder, path)
+                    relative = Uri.UnescapeDataString(New Uri(folder.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar).MakeRelativeUri(New Uri(path)).ToString()).Replace("/"c, IO.Path.DirectorySeparatorChar)
                 Catch
                 End Try
                 _filePaths.Add(path)

@@ -337,13 +337,13 @@ Partial Public Class CircuitDetailsDataGrids
             If txt.Trim() <> edit.StartText.Trim() AndAlso txt.Trim() <> shown.Trim() Then
                 ' Deferred until the grid has finished ending the edit, so its rows are not
                 ' changed from inside this event.
-                BeginInvoke(Sub() ApplyHeaderEdit(dg, edit.Rows, kind, txt, edit))
+                BeginInvoke(Sub() PressHeaderTyped(dg, e.ColumnIndex, kind, txt, edit.Rows))
             End If
             Exit Sub
         End If
         ' an element value is applied only when it differs
         If targets IsNot Nothing AndAlso IsKeptHere(kind) AndAlso txt <> CellEditValue(kind, targets(0)) Then
-            BeginInvoke(Sub() ApplyCellEdit(targets, kind, txt))
+            BeginInvoke(Sub() ApplyCellEdit(kind, txt, targets))
         End If
     End Sub
 
@@ -412,7 +412,7 @@ Partial Public Class CircuitDetailsDataGrids
             ' The rows are taken now, so a selection change before the deferred call does not
             ' alter them.
             Dim rows As List(Of Integer) = RowsFor(dg, row, col)
-            BeginInvoke(Sub() LinkHeaderOfRows(dg, col, rows))
+            BeginInvoke(Sub() PressHeader(dg, col, rows, New ValueSelectorForCircuitDetails.CellAnswer With {.Probe = True}, True))
             Exit Sub
         End If
         If kind = CellEditKind.StatusLink AndAlso e.KeyCode = Keys.F2 AndAlso IsStatusRow(dg, row) Then
@@ -420,7 +420,7 @@ Partial Public Class CircuitDetailsDataGrids
             e.SuppressKeyPress = True
             ' The rows are taken now, before the deferred call.
             Dim rows As List(Of Integer) = RowsFor(dg, row, col)
-            BeginInvoke(Sub() LinkPrefixOfRows(dg, col, rows))
+            BeginInvoke(Sub() OpenStatusMenu(dg, row, col, rows))
         End If
     End Sub
 

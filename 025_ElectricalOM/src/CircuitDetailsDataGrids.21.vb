@@ -82,6 +82,139 @@ Partial Public Class CircuitDetailsDataGrids
     End Sub
 
     ''' <summary>
+    ''' Header button handler for the value columns of the conductor grid (Length, Phase CSA, CPC
+    ''' installation, Sepr.CPC, Cable ID, Display Scheme, Max.temp, Extra cores, Cable class). It
+    ''' asks for one value for the clicked column and applies it to every selected row as one undo
+    ''' step. Each value is set on the element; sizes, CPC installation and extra cores are then
+    ''' applied through the circuit editor, which works out the cable from them.
+    ''' </summary>
+    Private Sub SetConductor(sender As Object, e As DataGridViewButtonHeaderCellEventArgs)
+
+        Dim dgv As DataGridView = Me.DataGridViewConductor
+        Dim header As DatagridViewButtonHeaderCell = sender
+        Dim col As Integer = header.ColumnIndex
+
+        Dim elements As New List(Of element)
+        For Each row As DataGridViewRow In dgv.SelectedRows
+            If row.Index >= 0 Then
+                Dim ele As element = TryCast(getElementFromRow(row.Index, dgv), element)
+                If ele IsNot Nothing Then elements.Add(ele)
+            End If
+        Next
+
+        Dim isNEC As Boolean = GlobalData.CoreRegulation = GlobalData.EnumCoreRegulation.NEC
+        Dim csaType = If(isNEC, ValueSelectorForCircuitDetails.ValueTypeEnum.CSA_NEC, ValueSelectorForCircuitDetails.ValueTypeEnum.CSA)
+        Dim f As ValueSelectorForCircuitDetails = Nothing
+        Select Case col
+            Case ColLength : f = New ValueSelectorForCircuitDetails(ValueSelectorForCircuitDetails.ValueTypeEnum.Length, _main)
+            Case 6 : f = New ValueSelectorForCircuitDetails(csaType, _main)
+            Case 7 : f = New ValueSelectorForCircuitDetails(ValueSelectorForCircuitDetails.ValueTypeEnum.CPCConfig, _main)
+            Case 8 : f = New ValueSelectorForCircuitDetails(csaType, _main) With {.isCPCCSA = True}
+            Case ColCableID, 20 : f = New ValueSelectorForCircuitDetails(ValueSelectorForCircuitDetails.ValueTypeEnum.Text, _main)
+            Case 11 : f = New ValueSelectorForCircuitDetails(ValueSelectorForCircuitDetails.ValueTypeEnum.CableDisplayScheme, _main)
+            Case 16 : f = New ValueSelectorForCircuitDetails(ValueSelectorForCircuitDetails.ValueTypeEnum.Temp, _main)
+            Case 18 : f = New ValueSelectorForCircuitDetails(ValueSelectorForCircuitDetails.ValueTypeEnum.ExtraCores, _main)
+        End Select
+        If f Is Nothing OrElse elements.Count = 0 OrElse f.ShowDialog(Me) <> DialogResult.OK Then Return
+
+        Dim value As Object = f.getValue()
+        ' The cable ID goes the way a typed cable ID cell goes, with its duplicate check.
+        If col = ColCableID Then
+            ApplyCellEdit(CellEditKind.CableID, CStr(value), elements)
+            Return
+        End If
+        Dim parallel As Integer = If(f.CheckBoxSameAmps.Checked AndAlso f.ComboBoxParallel.SelectedItem IsNot Nothing, CInt(f.ComboBoxParallel.SelectedItem), 1)
+
+        If Functions._MainForm.SplashScreenManager1.IsSplashFormVisible Then Functions._MainForm.SplashScreenManager1.CloseWaitForm()
+        Functions._MainForm.SplashScreenManager1.ShowWaitForm()
+        Me._main.Cursor = Cursors.WaitCursor
+        Dim redrawGuid As Guid = Me._main.__schematics_control._ptr_root.DisableRedraw()
+        Dim layoutGuid As Guid = Me._main.__schematics_control._ptr_root.DisableLayout
+        Dim ind As Integer = Me._main.BeginUndo("Circuit details conductor edit", True, False)
+
+        For Each ele As element In elements
+            PDimportFunctions.SetWaitFormText("Applying:" & ele.Description)
+            Select Case col
+                Case ColLength
+                    ele.length = CDbl(value)
+                Case 6
+                    If Not ele.IsBusbar Then
+                        ele.useParallelCables = parallel > 1
+                        ele.ParallelCables = parallel
+                        ele.s1 = CDbl(value)
+                        ApplyConductorThroughEditor(ele, -1)
+                    End If
+                Case 7
+                    If Not ele.IsBusbar Then
+                        ele.CPC_Installation = CStr(value)
+                        ele.cpc_config = Math.Max(0, f.ComboBoxCPCSelection.SelectedIndex)
+                        ApplyConductorThroughEditor(ele, -1)
+                    End If
+                Case 8
+                    If Not ele.IsBusbar Then
+                        ele.UseParallelCPC = parallel > 1
+                        ele.ParallelCPC = parallel
+                        ' "Selection" takes the chosen size; the other entries size the CPC by their rule.
+                        If f.ComboBoxCPCSelection.SelectedIndex <= 0 Then ele.s2 = CDbl(value)
+                        ApplyConductorThroughEditor(ele, f.ComboBoxCPCSelection.SelectedIndex - 1)
+                    End If
+                Case 11
+                    ele.CableDisplayShceme = CType(CInt(value), element.EnumCableDisplayShceme)
+                Case 16
+                    ' An empty value goes back to the conductor's own maximum temperature.
+                    ele.UseUserMaxTemp = Not (TypeOf value Is String)
+                    If ele.UseUserMaxTemp Then ele.UserMaxTemp = CDbl(value)
+                Case 18
+                    ele.EC = CInt(value)
+                    ApplyConductorThroughEditor(ele, -1)
+                Case 20
+                    ele.CableClass = CStr(value)
+            End Select
+            If TypeOf ele Is db Then CType(ele, db).MatchDeviceAndCablePropertiesForParallel()
+        Next
+
+        Me._main.__schematics_control._ptr_root.EnableLayout(layoutGuid)
+        Me._main.EndUndo(ind)
+        Me._main.BypasCircuitDetails = True
+        Me._main.updatecalcs(False)
+        Me._main.is_save()
+        Me._main.TreeView1_AfterSelect(Me, New TreeViewEventArgs(Me._main.TreeView1.SelectedNode))
+        Me._main.BypasCircuitDetails = False
+        Me._main.__schematics_control._ptr_root.EnableRedraw(redrawGuid, True)
+        If Functions._MainForm.SplashScreenManager1.IsSplashFormVisible Then Functions._MainForm.SplashScreenManager1.CloseWaitForm()
+        SetSelections(elements.Cast(Of TreeNode).ToList, dgv, False)
+        Me._main.Cursor = Cursors.Default
+
+    End Sub
+
+    ''' <summary>
+    ''' Loads the element into its circuit editor (the board editor for a db), so the editor takes
+    ''' the values just set on the element, sizes the CPC by rule when one is given (0 table, 1
+    ''' 100%, 2 50%, 3 25% of the phase conductor), and applies.
+    ''' </summary>
+    Private Sub ApplyConductorThroughEditor(ele As element, cpcRule As Integer)
+        If TypeOf ele Is db Then
+            With Me._main.DBCircuitEditor1
+                .FromCableChange = True
+                .this = ele
+                .Dialog1_Load()
+                If cpcRule >= 0 Then .ImportSizeCPCByRule(cpcRule)
+                .Button1_Click(Nothing, Nothing)
+                .FromCableChange = False
+            End With
+        Else
+            With Me._main.FinalCircuitEditorForGrid
+                .FromCableChange = True
+                .this = ele
+                .Dialog1_Load()
+                If cpcRule >= 0 Then .ImportSizeCPCByRule(cpcRule)
+                .Button1_Click(Nothing, Nothing)
+                .FromCableChange = False
+            End With
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Applies the cable chosen in CircuitDetailsSelectCable to every selected cable or db row.
     ''' Each element is loaded into the matching circuit editor, its controls are set as a user
     ''' would set them, and its apply button is pressed.

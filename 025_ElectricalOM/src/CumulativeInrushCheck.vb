@@ -117,7 +117,7 @@ Friend Module CumulativeInrushCheck
         Next
         ' The kept entry holds its own copy of the failing list, so changes the caller makes to
         ' the returned list do not leak into later cache hits.
-        _inrushChecksKept.AddOrUpdate(root, New InrushCheckKept With {.Parts = parts, .NotStartedRunning = notStartedRunning, .Ib = Ib, .MaxIsc = maxIsc, .Feeder = feeder, .Incomer = incomer, .FeederSwitches = fsw, .IncomerSwitches = isw, .Limit = limit, .Failing = New List(Of Integer)(failing)})
+        _inrushChecksKept.Remove(root) : _inrushChecksKept.Add(root, New InrushCheckKept With {.Parts = parts, .NotStartedRunning = notStartedRunning, .Ib = Ib, .MaxIsc = maxIsc, .Feeder = feeder, .Incomer = incomer, .FeederSwitches = fsw, .IncomerSwitches = isw, .Limit = limit, .Failing = New List(Of Integer)(failing)})
         Return failing
     End Function
 

@@ -264,7 +264,7 @@ Public Class CumulativeInrushPanel
             Dim steps As List(Of InrushStep) = CumulativeInrushCheck.CumulativeInrushSteps(root, tickedKinds(), Pending,
                 Ib, contributions, False, CheckBoxDecay.Checked)
             ' The marks and the top of the circuits lists survive the refresh
-            Dim selectedNames As Generic.HashSet(Of element) = New Generic.HashSet(Of element)(From i As ListViewItem In ListViewCircuits.SelectedItems Select CType(i.Tag, element))
+            Dim selectedNames As Generic.HashSet(Of element) = New Generic.HashSet(Of element)(From i As ListViewItem In ListViewCircuits.SelectedItems.Cast(Of ListViewItem)() Select CType(i.Tag, element))
             Dim topIndex As Integer = If(ListViewCircuits.TopItem Is Nothing, 0, ListViewCircuits.TopItem.Index)
             ' This stays set while the rows are rebuilt. Clearing the rows and setting Selected
             ' would otherwise run showSelectedStep once per row; it runs once after the loop
@@ -370,7 +370,7 @@ Public Class CumulativeInrushPanel
         _filling = True
         ' UPS rows show no step and are skipped when a step is applied, so they neither enable the
         ' combo nor take part in its shown step.
-        Dim selected As List(Of element) = (From i As ListViewItem In ListViewCircuits.SelectedItems Select n = CType(i.Tag, element) Where Not isUPS(n)).ToList
+        Dim selected As List(Of element) = (From i As ListViewItem In ListViewCircuits.SelectedItems.Cast(Of ListViewItem)() Select n = CType(i.Tag, element) Where Not isUPS(n)).ToList
         ComboBoxStep.Enabled = selected.Count > 0
         Dim steps As List(Of Integer) = (From n As element In selected Select stepNow(n)).Distinct.ToList
         If steps.Count = 1 Then

@@ -58,8 +58,6 @@ Public Class ElementStatusControls
             Dim isEn = (lang = "_en")
             LabelStatus.Text = If(isEn, "Status", "Κατάσταση")
             If LabelComment IsNot Nothing Then LabelComment.Text = If(isEn, "Status comment", "Σχόλιο κατάστασης")
-            ' The placeholder is used only when there is no separate comment label.
-            TextComment.PlaceholderText = If(LabelComment Is Nothing, If(isEn, "Status comment", "Σχόλιο κατάστασης"), "")
 
             ComboStatus.BeginUpdate()
             ComboStatus.Items.Clear()

@@ -18,7 +18,7 @@ Public NotInheritable Class EomZip
     ''' A low Deflate level, trading compression ratio for speed. Every packed block is also
     ''' compressed on its own, without references into earlier blocks.
     ''' </summary>
-    Private Const DeflateLevel As Integer = 2
+    Private Const DeflateLevel As CompressionLevel = CompressionLevel.Fastest
     Private Const BufferSize As Integer = 1048576
     ''' <summary>
     ''' A 32-bit field holding 4294967295 means "see the ZIP64 extra field", so values equal to it
@@ -199,7 +199,8 @@ Public NotInheritable Class EomZip
                             size += count
                         End While
                     End Using
-                    If size <> entry.Length OrElse EomZip.Crc32.Finish(crc) <> entry.Crc32 Then
+                    ' net48's ZipArchiveEntry keeps the stored check value in its private _crc32 field.
+                    If size <> entry.Length OrElse EomZip.Crc32.Finish(crc) <> CUInt(GetType(ZipArchiveEntry).GetField("_crc32", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(entry)) Then
                         Throw New InvalidDataException("The entry " & entry.FullName & " of the saved file does not match its stored check value.")
                     End If
                 End If
@@ -349,7 +350,7 @@ Public NotInheritable Class EomZip
                 Dim crc As UInteger = &HFFFFFFFFUI
                 Dim size As Long = 0
                 'Leave the archive stream open; further entries are written to it.
-                Using deflater As New DeflateStream(_fs, New ZLibCompressionOptions With {.CompressionLevel = EomZip.DeflateLevel}, True)
+                Using deflater As New DeflateStream(_fs, EomZip.DeflateLevel, True)
                     While True
                         Dim i As Integer = src.Read(buf, 0, buf.Length)
                         If i <= 0 Then Exit While
@@ -508,7 +509,7 @@ Public NotInheritable Class EomZip
             Dim t0 As Long = Stopwatch.GetTimestamp()
             Dim o() As Byte
             Using ms As New MemoryStream((fill \ 2) + 1024)
-                Using ds As New DeflateStream(ms, New ZLibCompressionOptions With {.CompressionLevel = EomZip.DeflateLevel}, True)
+                Using ds As New DeflateStream(ms, EomZip.DeflateLevel, True)
                     ds.Write(block, 0, fill)
                     ds.Flush()
                     ' The output is taken after Flush and before the DeflateStream is disposed. It

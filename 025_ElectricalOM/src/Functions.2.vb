@@ -191,7 +191,7 @@ Partial Module Functions
                 If db.DeviceInIncomerRCD.RCD_Adjustable = True Then
                     time = db.IncomerRCDAdjustableSec
                 Else
-                    time = getRCDTime(db.DeviceInIncomerRCD, Ief)
+                    time = getRCDTime(db.DeviceInIncomerRCD, Ief, Nothing)
                 End If
                 Device = db.DeviceInIncomerRCD
                 If lang = "_en" Then
@@ -224,7 +224,7 @@ Partial Module Functions
                 If db.DeviceInRCD.RCD_Adjustable = True Then
                     time = db.RCDAdjustableSec
                 Else
-                    time = getRCDTime(db.DeviceInRCD, Ief)
+                    time = getRCDTime(db.DeviceInRCD, Ief, Nothing)
                 End If
                 Device = db.DeviceInRCD
                 If lang = "_en" Then
@@ -261,7 +261,7 @@ Partial Module Functions
                 If db.DeviceInRCD.RCD_Adjustable = True Then
                     time = db.RCDAdjustableSec
                 Else
-                    time = getRCDTime(db.DeviceInRCD, Ief)
+                    time = getRCDTime(db.DeviceInRCD, Ief, Nothing)
                 End If
                 Device = db.DeviceInRCD
                 If lang = "_en" Then

@@ -459,7 +459,7 @@ Partial Module Functions
         End If
 
         ' A new two-element array {R, X} is returned, taken from the pair chosen above.
-        Return {getCPCSeparateRX2(NEC)(CPCSeparateRX2)(size).Item(index), getCPCSeparateRX2(NEC)(CPCSeparateRX2)(size).Item(index + 1)}
+        Return {getCPCSeparateRX2(NEC)(CPCSeparateRX2)(size)(index), getCPCSeparateRX2(NEC)(CPCSeparateRX2)(size)(index + 1)}
     End Function
 
 End Module

@@ -317,7 +317,7 @@ Partial Public Class main
                     fr.supply = cd
                     fr.WindowState = Windows.Forms.FormWindowState.Minimized
                     fr.StartPosition = FormStartPosition.Manual
-                    fr.Size = New Point(0, 0)
+                    fr.Size = New System.Drawing.Size(0, 0)
                     fr.new_main = Me
                     fr.PhaseChange = True
                     fr.Location = New Point(-1000, -1000)

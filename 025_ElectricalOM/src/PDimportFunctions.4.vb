@@ -267,7 +267,7 @@ Partial Module PDimportFunctions
             ' the display scaling.
             new_main.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
             new_main.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
-            _MainForm.ShowNewForm(new_main)
+            _MainForm.ShowNewForm(new_main, EventArgs.Empty)
             _MainForm.SplashScreenManager1.ShowWaitForm()
             SetWaitFormText("Preparing Entities Conversion")
             ElectricalOMCommon.Functions._GlobalData.AddProjectData(New ElectricalOMCommon.ProjectData(ElectricalOMCommon.Functions._GlobalData), new_main)

@@ -80,7 +80,7 @@ Partial Module ReportDataSetFunctions
                     ' Only HRC fuses get their own single-phase let-through. It is worked out from
                     ' the upstream fault level with the single-phase flag set. Other devices reuse
                     ' the limited RMS value.
-                    If db.type = element.enumType.HRC_FUSE Then
+                    If db.type = ElectricalOMCommon.element.enumType.HRC_FUSE Then
                         FaultOut1ph = getLimitCurrent(db.DeviceInSC, maxIscIncomer, db.VoltageStepForFaultLevel, True, db.Re_circuit, db.Xe_circuit * db._FreqXMultiplier, db.DC, db.Icu_from_device, limited)
                     End If
                 Else
@@ -113,7 +113,7 @@ Partial Module ReportDataSetFunctions
                     peak = getLimitCurrent(db.DeviceInIncomerSC, maxIsc, db.VoltageStepForFaultLevel, False, db.Re_circuit, db.Xe_circuit * db._FreqXMultiplier, db.DC, db.Icu_from_device_incomer, limited)
                     FaultOut = PeakToRMS(peak, db.Re_circuit, db.Xe_circuit * db._FreqXMultiplier, db.DC)
                     FaultOut1ph = FaultOut
-                    If db.type = element.enumType.HRC_FUSE Then
+                    If db.type = ElectricalOMCommon.element.enumType.HRC_FUSE Then
                         FaultOut1ph = getLimitCurrent(db.DeviceInIncomerSC, db.MaxIsc1Ph, db.VoltageStepForFaultLevel, True, db.Re_circuit, db.Xe_circuit * db._FreqXMultiplier, db.DC, db.Icu_from_device_incomer, limited)
                     End If
                 Else
@@ -213,7 +213,7 @@ Partial Module ReportDataSetFunctions
                 clientEndNote = "Client: "
             End If
         End If
-        lrow.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & clientEndNote & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail()
+        lrow.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & clientEndNote & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
         lrow.Report_label = reportview.ReportDescription(reportview.EnumReportType.ArcFlash)
         dataset.Labels.Rows.Add(lrow)
 
@@ -272,7 +272,7 @@ Partial Module ReportDataSetFunctions
 
 
             ' Spare ways and surge protective devices among the end devices never get a row.
-            If use_as_element AndAlso TypeOf el Is element AndAlso el.TreeNodeType = element.EnumTreeNodeType.End_device Then
+            If use_as_element AndAlso TypeOf el Is ElectricalOMCommon.element AndAlso el.TreeNodeType = ElectricalOMCommon.element.EnumTreeNodeType.End_device Then
                 With CType(el, element)
                     If .TypeElement IsNot Nothing AndAlso .TypeElement.IsSpare Then
                         use_as_element = False
@@ -401,7 +401,7 @@ Partial Module ReportDataSetFunctions
             For Each el1 As element In el.Nodes
                 ' Spare ways never get a row.
                 If TypeOf el1 IsNot spare Then
-                    If el1.TreeNodeType = element.EnumTreeNodeType.End_device Then
+                    If el1.TreeNodeType = ElectricalOMCommon.element.EnumTreeNodeType.End_device Then
                         AddArcFlashRows(main, el1, DATA, EnumDeviceScope.all)
                     Else
                         AddArcFlashRows(main, el1, DATA, EnumDeviceScope.all, False)

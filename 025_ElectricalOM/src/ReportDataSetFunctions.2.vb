@@ -163,7 +163,7 @@ Partial Module ReportDataSetFunctions
         If db.useDForPreDefineLoad = 1 Then
             ' The panel's power factor is the lowest of its three phases, e.g. 0.92, 0.88 and 0.95
             ' give 0.88. No row is added when all three are 1 or more.
-            Dim pfcMin As Double = Math.Min(db.PreDefinePF_L1(), Math.Min(db.PreDefinePF_L2(), db.PreDefinePF_L3()))
+            Dim pfcMin As Double = Math.Min(db.PreDefinePF_L1, Math.Min(db.PreDefinePF_L2, db.PreDefinePF_L3))
             If pfcMin < 1 Then
                 Dim Row As PowerFactorDataSet.ELEMENTRow = data.ELEMENT.NewRow
 

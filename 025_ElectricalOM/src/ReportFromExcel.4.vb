@@ -174,7 +174,7 @@ Partial Public Class ReportFromExcel
 
                 ' Uses the db argument, not element. maxIsc is divided by 1000, so the cell shows
                 ' kA. Example: 15678 becomes 15.68.
-                Dim _faultLevel As Double = db.maxIsc()
+                Dim _faultLevel As Double = db.maxIsc
                 Dim _limited As Boolean = False
                 Dim _maxfault As Double = 0
                 Dim _maxBasedon As String = ""

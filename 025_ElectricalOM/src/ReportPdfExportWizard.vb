@@ -239,7 +239,6 @@ Public Class ReportPdfExportWizard
         Handles FolderEdit.ButtonClick
         Using browse As New FolderBrowserDialog
             browse.Description = "Folder for the PDF files"
-            browse.UseDescriptionForTitle = True
             ' SelectedPath is only set to a folder that exists.
             If Directory.Exists(FolderEdit.Text) Then browse.SelectedPath = FolderEdit.Text
             If browse.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then

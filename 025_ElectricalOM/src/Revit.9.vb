@@ -306,7 +306,7 @@ Partial Public Module Revit
                 Continue For
             End If
 
-            Dim xEle As XElement = getXelementRevit(_main:=_main, Ele:=el)
+            Dim xEle As XElement = getXelementRevit(_main:=_main, el:=el)
             If ElectricalOMCommon.GlobalData.UseLocalRegs = True Then _main.Options.LocalRegME()
             xRoot.Add(xEle)
 

@@ -115,7 +115,7 @@ Public Class ShortCircuitScenariosForm
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim s As New ElectricalOMCommon.ShortCircuitScenario
-        s.Key() = Functions.getGUID(False)
+        s.Key = Functions.getGUID(False)
         s.SupplyKey = _main.ActiveSupply.Key
         s.Active = True
         ' The scenario is added to the dictionary before its parallel keys and name are filled in;

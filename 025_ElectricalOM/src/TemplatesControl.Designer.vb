@@ -225,7 +225,6 @@ Partial Class TemplatesControl
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TextBoxSearch.Location = New System.Drawing.Point(0, 29)
         Me.TextBoxSearch.Name = "TextBoxSearch"
-        Me.TextBoxSearch.PlaceholderText = "Search templates"
         Me.TextBoxSearch.Size = New System.Drawing.Size(234, 23)
         Me.TextBoxSearch.TabIndex = 2
         '

@@ -147,7 +147,7 @@ Partial Public Class VELROTEC_FORMS
         For Each obj In Me.SplitContainer1.Panel2.Controls
             If obj.ToString.Contains("Panel") Then 'size
                 If Not obj.Name = "Panel_99" And Not obj.Name = "Panel_999" And Not obj.Name = "Panel_999999" And Not obj.Name = "Panel_9999999" Then
-                    obj.Size = New Size(New Point(793, 1122))
+                    obj.Size = New System.Drawing.Size(New System.Drawing.Point(793, 1122))
                 Else
                     If obj.Name = "Panel_99" Or obj.Name = "Panel_999" Then
                         obj.Size = Me.Panel_99.Size
@@ -173,7 +173,7 @@ Partial Public Class VELROTEC_FORMS
                     Ly = 1
                 End If
 
-                obj.Location = New Point(Lx, Ly)
+                obj.Location = New System.Drawing.Point(Lx, Ly)
             End If
         Next
 

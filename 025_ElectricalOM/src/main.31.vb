@@ -71,7 +71,7 @@ Partial Public Class main
                 _length = _straight_length(_from_polyline)
             End If
             ' Recorded on the pasted node too, so pasting it again carries the same length.
-            _copied_straightened.AddOrUpdate(to_node, _length)
+            _copied_straightened.Remove(to_node) : _copied_straightened.Add(to_node, _length)
             _to_straighten_after_the_paste.Add(New KeyValuePair(Of TreeNode, Double)(to_node, _length))
         Catch
         End Try
@@ -171,7 +171,7 @@ Partial Public Class main
         'Keeps what a node was copied from - for the ones under the copied one drawn with it, not copied themselves
         Try
             If to_node Is Nothing OrElse from_node Is Nothing OrElse to_node Is from_node Then Exit Sub
-            _copied_from_nodes.AddOrUpdate(to_node, from_node)
+            _copied_from_nodes.Remove(to_node) : _copied_from_nodes.Add(to_node, from_node)
         Catch
         End Try
     End Sub

@@ -161,7 +161,7 @@ Partial Public Class main
         If TypeOf TreeView1.SelectedNode Is db AndAlso DirectCast(TreeView1.SelectedNode, db).StreetLight Then MakeLightCircuit(elm)
         ' Motor starter settings override the plan watt and the kind-102 watt. They also apply
         ' when the containing board is a motor starter or has one as a parent.
-        If sender Is MOTORSTARTER_3PhNToolStripMenuItem8 OrElse (TypeOf nd Is db AndAlso DirectCast(nd, db).IsMotorStarter) OrElse (TypeOf nd Is db AndAlso DirectCast(nd, db).IsParentMotorStarter()) Then
+        If sender Is MOTORSTARTER_3PhNToolStripMenuItem8 OrElse (TypeOf nd Is db AndAlso DirectCast(nd, db).IsMotorStarter) OrElse (TypeOf nd Is db AndAlso DirectCast(nd, db).IsParentMotorStarter(0)) Then
             elm._kind = "0"
             elm.useCPD = (False)
             elm.MotorStartingCurrentM = 6.5

@@ -273,7 +273,7 @@ Partial Public Class main
                     End If
 
                     root.Nodes.Add(spare_add)
-                    CType(spare_add, element).SetNodeText(True, Nothing, False)
+                    element.SetNodeText(CType(spare_add, element), True, Nothing, False)
                 Next
                 ' Index is taken before removal, so the new db is inserted at the position the
                 ' replaced node had.
@@ -335,7 +335,7 @@ Partial Public Class main
                 End If
 
                 root.Nodes.Add(spare_add)
-                spare_add.SetNodeText(True, Nothing, False)
+                element.SetNodeText(spare_add, True, Nothing, False)
             Next
 
             ' THATS THE DEAL HERE. NATURAL COLOR CHANGE SINCE WHEN COMES FROM SPARE HAS COLOR OF THAT. THEN IT SHOULD RETURN TO NORMAL COLOR
@@ -437,7 +437,7 @@ Partial Public Class main
         TreeView1.ContextMenuStrip.Hide()
         InsertToolStripMenuItem.HideDropDown()
 
-        root.SetNodeText(True, Nothing, True)
+        element.SetNodeText(root, True, Nothing, True)
 
         TreeView1.SelectedNode = root
         TreeView1.SkipTreeSelectEvent = False

@@ -139,7 +139,7 @@ Partial Public Class main
         ToolTipTree.Active = False 'turn off tooltips
         ' The scroll position is saved before BeginUpdate and put back near the end, after the
         ' selection has been restored.
-        Dim ptScroll As New Point
+        Dim ptScroll As New System.Drawing.Point
         ptScroll = GetTreeViewScrollPos(TreeView1)
 
         TreeView1.BeginUpdate()
@@ -204,7 +204,7 @@ Partial Public Class main
                 ToolStripButtonShowWarnings.Text = "Προειδοποιήσεις: " & DataGridViewErrors.Rows.Count
             End If
 
-            ToolStripButtonShowCritical.ForeColor = Color.Black
+            ToolStripButtonShowCritical.ForeColor = System.Drawing.Color.Black
             ToolStripButtonShowCritical.Image = Nothing
             ToolStripButtonShowCritical.Visible = False
 
@@ -432,7 +432,7 @@ Partial Public Class main
 
                 Dim sup_others As Tree.TreeNode = sup
 
-                sup_others.ForeColor = Color.Black
+                sup_others.ForeColor = System.Drawing.Color.Black
                 If sup_others.Text = "" Then
                     sup.Description = SupplyTxt
                 End If
@@ -1560,13 +1560,13 @@ Partial Public Class main
         End If
 
         If total_count_warnings_critical > 0 Then
-            ToolStripButtonShowCritical.ForeColor = Color.Red
+            ToolStripButtonShowCritical.ForeColor = System.Drawing.Color.Red
             If Not ToolStripButtonShowCritical.Image Is _critical_warning_image() Then
                 ToolStripButtonShowCritical.Image = _critical_warning_image()
             End If
             ToolStripButtonShowCritical.Visible = True
         Else
-            ToolStripButtonShowCritical.ForeColor = Color.Black
+            ToolStripButtonShowCritical.ForeColor = System.Drawing.Color.Black
             ToolStripButtonShowCritical.Image = Nothing
             ToolStripButtonShowCritical.Visible = False
         End If

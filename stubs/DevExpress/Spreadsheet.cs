@@ -235,6 +235,12 @@ namespace DevExpress.Spreadsheet
             else if (bool.TryParse(text, out var b)) C.Value = b;
             else C.Value = text;
         }
+        /// <summary>As above; unless the number format is kept, the cell goes back to the General format.</summary>
+        public void SetValueFromText(string text, bool preserveCellNumberFormat)
+        {
+            if (!preserveCellNumberFormat) NumberFormat = "General";
+            SetValueFromText(text);
+        }
         public void CopyFrom(Cell source) => C.CopyFrom(source.C);
         public new bool IsMerged => C.IsMerged();
         public string NumberFormat { get => C.Style.NumberFormat.Format; set => C.Style.NumberFormat.Format = value; }

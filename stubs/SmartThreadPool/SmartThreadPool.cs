@@ -18,6 +18,7 @@ namespace Amib.Threading
         object Result { get; }
         object Exception { get; }
         bool IsCompleted { get; }
+        object GetResult();
     }
 
     public interface IWorkItemsGroup
@@ -28,12 +29,22 @@ namespace Amib.Threading
 
     public class SmartThreadPool : IDisposable
     {
+        private readonly List<WorkItemsGroup> _groups = new List<WorkItemsGroup>();
+
         public IWorkItemsGroup CreateWorkItemsGroup(int concurrency)
         {
-            return new WorkItemsGroup(concurrency);
+            var group = new WorkItemsGroup(concurrency);
+            lock (_groups) _groups.Add(group);
+            return group;
         }
 
-        public void Dispose() { }
+        /// <summary>Closes the pool: items not yet started are cancelled, and no more are taken.</summary>
+        public void Shutdown()
+        {
+            lock (_groups) foreach (var group in _groups) group.Closed = true;
+        }
+
+        public void Dispose() { Shutdown(); }
 
         private sealed class WorkItem : IWorkItemResult
         {
@@ -42,12 +53,20 @@ namespace Amib.Threading
             public object Exception { get; internal set; }
             public bool IsCompleted { get { return Done.WaitOne(0); } }
             public IWorkItemResult GetWorkItemResult() { return this; }
+            /// <summary>Waits for the item; an exception the callback threw is thrown again, wrapped.</summary>
+            public object GetResult()
+            {
+                Done.WaitOne();
+                if (Exception != null) throw new System.Reflection.TargetInvocationException((Exception)Exception);
+                return Result;
+            }
         }
 
         private sealed class WorkItemsGroup : IWorkItemsGroup
         {
             private readonly Semaphore _slots;
             private readonly List<WorkItem> _items = new List<WorkItem>();
+            internal volatile bool Closed;
 
             internal WorkItemsGroup(int concurrency)
             {
@@ -57,12 +76,17 @@ namespace Amib.Threading
 
             public IWorkItemResult QueueWorkItem(WorkItemCallback callback, object state)
             {
+                if (Closed) throw new InvalidOperationException("The pool has been shut down.");
                 var item = new WorkItem();
                 lock (_items) _items.Add(item);
                 ThreadPool.QueueUserWorkItem(_ =>
                 {
                     _slots.WaitOne();
-                    try { item.Result = callback(state); }
+                    try
+                    {
+                        if (Closed) throw new OperationCanceledException("The pool was shut down before the work item started.");
+                        item.Result = callback(state);
+                    }
                     catch (Exception ex) { item.Exception = ex; }
                     finally { _slots.Release(); item.Done.Set(); }
                 });
