@@ -264,7 +264,7 @@ Partial Public Class RootContainer
         If _layers_frames_dictionary.ContainsKey(_layer) = False Then Exit Sub
 
         Dim _frame As Frame = _layers_frames_dictionary(_layer)
-        If _frame Is Nothing OrElse _frame._scale_with_frame = Frame.ObjectsScaledWithFrame.[Nothing] Then Exit Sub
+        If _frame Is Nothing OrElse _frame._scale_with_frame = 0 Then Exit Sub
         If _frame._frame_figure Is Nothing Then Exit Sub
 
         Dim s As Integer = _frame._scale_with_frame
@@ -278,7 +278,7 @@ Partial Public Class RootContainer
         ' _scale_with_frame moves when its flags share a bit with s. A figure with none moves
         ' only when s has a bit outside this set, such as Labels. The And result is nonzero or
         ' zero and converts to True or False.
-        Const FRAME_AUTOSCALED_TYPES As Integer = (Frame.ObjectsScaledWithFrame.All And (Not Frame.ObjectsScaledWithFrame.Labels))
+        Const FRAME_AUTOSCALED_TYPES As Integer = (Frame.ScaleWithSchedules Or Frame.ScaleWithLegends Or Frame.ScaleWithTexts Or Frame.ScaleWithBlocks Or Frame.ScaleWithOther)
         Dim ShouldTransform As Func(Of vdFigure, Boolean) =
             Function(fig)
                 With CType(fig, CircuitOM)
@@ -332,7 +332,7 @@ Partial Public Class RootContainer
                 End If
             Next
 
-            If s And Frame.ObjectsScaledWithFrame.Labels Then
+            If s And Frame.ScaleWithLabels Then
                 _scale_labels_with_frame(_layer, _ratio)
             End If
         Finally

@@ -468,9 +468,9 @@ Partial Public Class RootContainer
 						Try
 							' The tighter 0.001 point tolerance applies only to this vertex
 							' cleanup and is put back after it.
-							Dim tmp6 As Double = Globals.DefaultPointEquality : Globals.DefaultPointEquality = 0.001
+							Dim tmp6 As Double = MiviTro.Geometry.Globals.DefaultPointEquality : MiviTro.Geometry.Globals.DefaultPointEquality = 0.001
 							_ActivePolylineShape.Vertexes.RemoveInLinePoints() : _ActivePolylineShape.Vertexes.RemoveEqualPoints()
-							Globals.DefaultPointEquality = tmp6
+							MiviTro.Geometry.Globals.DefaultPointEquality = tmp6
 
 							' The cursor is moved into the polyline's own coordinates before the
 							' segment lookup.

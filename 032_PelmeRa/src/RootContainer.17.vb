@@ -530,11 +530,11 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
             If swbd IsNot Nothing Then
                 For i = 0 To swbd.Supplies.Length - 1
                     If swbd.Supplies(i) Is _supply Then
-                        Return _circuit(i)
+                        Return _circuit(CUInt(i))
                     End If
                 Next
             End If
-            Return _circuit(0)
+            Return _circuit(0UI)
         Catch ex As Exception
 
         End Try

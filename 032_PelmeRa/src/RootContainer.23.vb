@@ -612,7 +612,7 @@ Partial Public Class RootContainer
 
                         ' The ?. operator gives Nothing for an empty slot, and then TryCast yields
                         ' no polyline.
-                        Dim poli = TryCast(active_swb(i)?.Internal, PolyLine)
+                        Dim poli = TryCast(active_swb(CUInt(i))?.Internal, PolyLine)
                         If Not poli Is Nothing AndAlso poli.Vertexes.Count > 0 Then
                             ' The last vertex is the conductor's end and the first is its start.
                             ' Both are mapped through ECSMatrix into drawing coordinates.

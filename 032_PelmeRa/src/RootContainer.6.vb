@@ -45,7 +45,7 @@ Partial Public Class RootContainer
         Try
             Dim _traversed As New Generic.HashSet(Of Object)
             For i As Integer = 0 To Atoms.Length - 1
-                Dim _group = TryCast(Atoms(i), GroupOM)
+                Dim _group = TryCast(Atoms.Item(i), GroupOM)
                 If _group Is Nothing Then
                     Continue For
                 End If
@@ -107,7 +107,7 @@ Partial Public Class RootContainer
                       End Sub
         Try
             For i As Integer = 0 To Atoms.Length - 1
-                Dim _group = TryCast(Atoms(i), GroupOM)
+                Dim _group = TryCast(Atoms.Item(i), GroupOM)
                 If _group Is Nothing Then
                     Continue For
                 End If
@@ -138,7 +138,7 @@ Partial Public Class RootContainer
         Try
             Dim _repaired As New Generic.List(Of SwitchBoardOM)
             For i As Integer = 0 To Atoms.Length - 1
-                Dim _group = TryCast(Atoms(i), GroupOM)
+                Dim _group = TryCast(Atoms.Item(i), GroupOM)
                 If _group Is Nothing Then
                     Continue For
                 End If
@@ -405,7 +405,7 @@ Partial Public Class RootContainer
                 c.ConductorArray.Length = 0 Then
                 Return False
             End If
-            Dim _conductor As PolyLine = TryCast(c(0)?.Internal, PolyLine)
+            Dim _conductor As PolyLine = TryCast(c(0UI)?.Internal, PolyLine)
             Return _conductor IsNot Nothing AndAlso
                 _conductor.Vertexes.Count >= 2
         Catch
@@ -420,7 +420,7 @@ Partial Public Class RootContainer
             End If
 
             Dim _feeder As CustomFeeder = CType(c.Internal, CustomFeeder)
-            Dim _conductor As PolyLine = CType(c(0).Internal, PolyLine)
+            Dim _conductor As PolyLine = CType(c(0UI).Internal, PolyLine)
             Dim _start As gPoint = _conductor.StartOnDrawing
             ' The last vertex is in the conductor's own coordinates and is mapped through
             ' ECSMatrix so it can be compared with StartOnDrawing.

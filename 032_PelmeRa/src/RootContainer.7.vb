@@ -472,8 +472,8 @@ Partial Public Class RootContainer
         If _mouseX = -99999 And _mouseY = -99999 Then
             Return True
         End If
-        Dim x As Double = _doc.CursorPos(CType(location, Point)).x
-        Dim y As Double = _doc.CursorPos(CType(location, Point)).y
+        Dim x As Double = _doc.CursorPos(CType(location, Drawing.Point)).x
+        Dim y As Double = _doc.CursorPos(CType(location, Drawing.Point)).y
         ' A move counts only if it is at least 0.5 drawing units on either axis from the stored
         ' integer position.
         If Abs(_mouseX - x) < 0.5 AndAlso Abs(_mouseY - y) < 0.5 Then
@@ -513,7 +513,7 @@ Partial Public Class RootContainer
     End Function
 
     Protected Sub _MouseMoveSectionBT(sender As Object, e As MouseEventArgs)
-        Dim mouse As Point
+        Dim mouse As Drawing.Point
         Dim dy As Double
         Dim extended As Boolean
         If _selection_for_replacement IsNot Nothing AndAlso Not _under_multi_select() AndAlso TypeOf _selection_for_replacement Is BusBarTrunkingSectionOM Then
@@ -532,8 +532,8 @@ Partial Public Class RootContainer
                 End If
                 ' The cursor is snapped to the section's placement row, and _mouseX/_mouseY are
                 ' reset there, so the next dy is measured from the snapped point.
-                Dim placement As Point = section._cursor_placement_bt()
-                Dim target As New Point(mouse.X, placement.Y)
+                Dim placement As Drawing.Point = section._cursor_placement_bt()
+                Dim target As New Drawing.Point(mouse.X, placement.Y)
                 Dim targetOnDrawing As gPoint = Document.CursorPos(target)
                 _mouseX = CInt(targetOnDrawing.x)
                 _mouseY = CInt(targetOnDrawing.y)
@@ -548,7 +548,7 @@ Partial Public Class RootContainer
     End Sub
 
     Protected Sub _MouseMoveSectionTB(sender As Object, e As MouseEventArgs)
-        Dim mouse As Point
+        Dim mouse As Drawing.Point
         Dim dy As Double
         Dim extended As Boolean
         If _selection_for_replacement IsNot Nothing AndAlso Not _under_multi_select() AndAlso TypeOf _selection_for_replacement Is BusBarTrunkingSectionOM Then
@@ -564,8 +564,8 @@ Partial Public Class RootContainer
                     CType(_selection_for_replacement.Group, TrunkingLayout)._place_trunk(CType(_selection_for_replacement, BusBarTrunkingSectionOM))
                     _doc.Redraw(True)
                 End If
-                Dim placement As Point = section._cursor_placement_tb()
-                Dim target As New Point(mouse.X, placement.Y)
+                Dim placement As Drawing.Point = section._cursor_placement_tb()
+                Dim target As New Drawing.Point(mouse.X, placement.Y)
                 Dim targetOnDrawing As gPoint = Document.CursorPos(target)
                 _mouseX = CInt(targetOnDrawing.x)
                 _mouseY = CInt(targetOnDrawing.y)

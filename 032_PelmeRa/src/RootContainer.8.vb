@@ -144,7 +144,7 @@ Partial Public Class RootContainer
 
                     ' The origin is cloned so the recorded start point keeps the value it has
                     ' before any displacement.
-                    _add_undo_item(New SchematicElementMoveUndoAction(_selection_for_replacement, _selection_for_replacement.PrimaryOriginEx(False).Clone))
+                    _add_undo_item(New SchematicElementMoveUndoAction(_selection_for_replacement, _selection_for_replacement.Indexer(False).Clone))
 
                     If MultiSelectionContainsCircuit(_selection_for_replacement) Then
                         For Each entity As MiviTro.Professional.vdPrimaries.vdFigure In _schematics_control._multi_selections_for_transformation
@@ -153,7 +153,7 @@ Partial Public Class RootContainer
                                     Dim feeder_figure As Object = CType(entity, PelmeRa.VDFTypes.CustomFeeder).ref.TreeNode.ExtendedTag
                                     If Not _selection_for_replacement Is feeder_figure Then
                                         ' Feeders are recorded by Origin, while the main
-                                        ' selection uses PrimaryOriginEx(False). Undo restores
+                                        ' selection uses its origin Indexer(False). Undo restores
                                         ' each one to the point captured here.
                                         _add_undo_item(New SchematicElementMoveUndoAction(feeder_figure, feeder_figure.Origin.Clone))
                                         Dim swicthboard As PelmeRa.Primitives.SwitchBoardOM = TryCast(feeder_figure, PelmeRa.Primitives.SwitchBoardOM)
@@ -171,7 +171,7 @@ Partial Public Class RootContainer
             End If
             Dim m_offset As New gPoint
             Dim m_curr As gPoint = action.OsnapOrthoMouseLocation
-            Dim m_ins As gPoint = New gPoint(_selection_for_replacement.PrimaryOriginEx(False).x, _selection_for_replacement.PrimaryOriginEx(False).y, 0)
+            Dim m_ins As gPoint = New gPoint(_selection_for_replacement.Indexer(False).x, _selection_for_replacement.Indexer(False).y, 0)
 
             Dim curr_diff_x As Double = Math.Abs(m_curr.x - _olp.x)
             Dim curr_diff_y As Double = Math.Abs(m_curr.y - _olp.y)
@@ -220,7 +220,7 @@ Partial Public Class RootContainer
             ' The manual-mode check sees the proposed point before it is assigned as the
             ' origin.
             _check_manual_mode(m_ins, Nothing)
-            _selection_for_replacement.PrimaryOriginEx(False) = m_ins
+            _selection_for_replacement.Indexer(False) = m_ins
             _selection_for_replacement.Displacement(False) = m_offset
             ' Conductors are redrawn only while a selection group is set.
             If _selection_group IsNot Nothing Then

@@ -301,7 +301,7 @@ Partial Public Class SchematicsControl
         SplitContainer1.IsSplitterFixed = True
         SplitContainer1.Location = New System.Drawing.Point(0, 0)
         SplitContainer1.Name = "SplitContainer1"
-        SplitContainer1.Orientation = Orientation.Horizontal
+        SplitContainer1.Orientation = System.Windows.Forms.Orientation.Horizontal
 
         SplitContainer1.Panel1.Controls.Add(_DrawingCommands)
         SplitContainer1.Panel1Collapsed = True

@@ -62,7 +62,7 @@ Partial Class SwitchesConfigurationForm
         SplitContainer1.IsSplitterFixed = True
         SplitContainer1.Location = New Point(0, 0)
         SplitContainer1.Name = "SplitContainer1"
-        SplitContainer1.Orientation = Orientation.Horizontal
+        SplitContainer1.Orientation = System.Windows.Forms.Orientation.Horizontal
         ' 
         ' SplitContainer1.Panel1
         ' 
@@ -121,7 +121,7 @@ Partial Class SwitchesConfigurationForm
         SplitContainer2.IsSplitterFixed = True
         SplitContainer2.Location = New Point(0, 0)
         SplitContainer2.Name = "SplitContainer2"
-        SplitContainer2.Orientation = Orientation.Horizontal
+        SplitContainer2.Orientation = System.Windows.Forms.Orientation.Horizontal
         ' 
         ' SplitContainer2.Panel1
         ' 

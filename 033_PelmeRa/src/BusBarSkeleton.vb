@@ -251,24 +251,24 @@ Imports MiviTro.Render
         Dim _sklt As BusBarSkeleton = CType(_cp, BusBarSkeleton)
 
         _number_of_modules = _sklt._number_of_modules
-        _left_divider = CType(_sklt._left_divider._clone, PolyLine)
-        _right_divider = CType(_sklt._right_divider._clone, PolyLine)
+        _left_divider = CType(_sklt._left_divider.Clone, PolyLine)
+        _right_divider = CType(_sklt._right_divider.Clone, PolyLine)
         _ways_sections = Array.CreateInstance(GetType(PolyLine), _sklt._ways_sections.Length)
 
         For I As Integer = 0 To _sklt._ways_sections.Length - 1
-            _ways_sections(I) = CType(_sklt._ways_sections(I)._clone, PolyLine)
+            _ways_sections(I) = CType(_sklt._ways_sections(I).Clone, PolyLine)
         Next
 
         _ph = _sklt._ph
 
         _label_rectangles = System.Array.CreateInstance(GetType(LabelRectangle), _sklt._label_rectangles.Length)
         For I As Integer = 0 To _sklt._label_rectangles.Length - 1
-            _label_rectangles(I) = CType(_sklt._label_rectangles(I)._clone, LabelRectangle)
+            _label_rectangles(I) = CType(_sklt._label_rectangles(I).Clone, LabelRectangle)
         Next
 
         _slot_rectangles = System.Array.CreateInstance(GetType(VDFTypes.Rectangle), _sklt._slot_rectangles.Length)
         For I As Integer = 0 To _sklt._slot_rectangles.Length - 1
-            _slot_rectangles(I) = CType(_sklt._slot_rectangles(I)._clone, VDFTypes.Rectangle)
+            _slot_rectangles(I) = CType(_sklt._slot_rectangles(I).Clone, VDFTypes.Rectangle)
         Next
 
         _start_from_top = _sklt._start_from_top
@@ -303,7 +303,7 @@ Imports MiviTro.Render
         End If
 
         For I As Integer = 0 To _number_of_modules - 1
-            _slot_rectangles(I)._color = _color
+            _slot_rectangles(I)._set_color(_color, True)
             _slot_rectangles(I).Update()
         Next
     End Sub
@@ -315,17 +315,17 @@ Imports MiviTro.Render
     Protected Sub _color_slot_rectangles_three_phase()
         For I As Integer = 0 To _number_of_modules - 1 Step 3
             With _slot_rectangles(I)
-                ._color = Drawing.Color.Brown
+                ._set_color(Drawing.Color.Brown, True)
                 .Update()
             End With
 
             With _slot_rectangles(I + 1)
-                ._color = Drawing.Color.White
+                ._set_color(Drawing.Color.White, True)
                 .Update()
             End With
 
             With _slot_rectangles(I + 2)
-                ._color = Drawing.Color.Gray
+                ._set_color(Drawing.Color.Gray, True)
                 .Update()
             End With
         Next
@@ -511,17 +511,17 @@ Imports MiviTro.Render
         ' touches that edge.
         If _start_from_top Then
             _initial_pt = New gPoint(_x_center, _y_max, 0)
-            _initial_pt.y -= _label_rectangles(0)._Box.Height / 2
+            _initial_pt.y -= _label_rectangles(0).WorldBox.Height / 2
             _step = -1 * _step
         Else
             _initial_pt = New gPoint(_x_center, _y_min, 0)
-            _initial_pt.y += _label_rectangles(0)._Box.Height / 2
+            _initial_pt.y += _label_rectangles(0).WorldBox.Height / 2
         End If
 
         For I As Integer = 0 To _label_rectangles.Length - 1
             _label_rectangle = _label_rectangles(I)
             _label_rectangle.Update()
-            _displacement = _initial_pt - _label_rectangle._Box.MidPoint
+            _displacement = _initial_pt - _label_rectangle.WorldBox.MidPoint
             _label_rectangle.Origin += _displacement
             _label_rectangle.Update()
             _initial_pt.y += _step
@@ -1037,7 +1037,7 @@ Imports MiviTro.Render
         _update()
 
         For I As Integer = 0 To _label_rectangles.Length - 1
-            _label_rectangles(I)._prepare_label()
+            _label_rectangles(I)._scale_label()
         Next
     End Sub
     ''' <summary>
@@ -1061,7 +1061,7 @@ Imports MiviTro.Render
 
         For I As Integer = 0 To _label_rectangles.Length - 1
             _label_rectangle = New LabelRectangle(_breadth, _height)
-            _label_rectangle._apply_label(_string_from_phase(_ph))
+            _label_rectangle._apply_label_one(_string_from_phase(_ph))
             _label_rectangles(I) = _label_rectangle
         Next I
 
@@ -1091,15 +1091,15 @@ Imports MiviTro.Render
         ' multiple of three.
         For I As Integer = 0 To _label_rectangles.Length - 1 Step 3
             Dim _label_rectangle As New LabelRectangle(_label_rectangle_width, _label_rectangle_height)
-            _label_rectangle._apply_label("L1")
+            _label_rectangle._apply_label_one("L1")
             _label_rectangles(I) = _label_rectangle
 
             Dim _label_rectangle1 As New LabelRectangle(_label_rectangle_width, _label_rectangle_height)
-            _label_rectangle1._apply_label("L2")
+            _label_rectangle1._apply_label_one("L2")
             _label_rectangles(I + 1) = _label_rectangle1
 
             Dim _label_rectangle2 As New LabelRectangle(_label_rectangle_width, _label_rectangle_height)
-            _label_rectangle2._apply_label("L3")
+            _label_rectangle2._apply_label_one("L3")
             _label_rectangles(I + 2) = _label_rectangle2
         Next
 

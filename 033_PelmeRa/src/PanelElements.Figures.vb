@@ -31,7 +31,7 @@ Public Class Figure : Inherits Shape : Implements Runtime.Serialization.ISeriali
     Public Sub New(info As Runtime.Serialization.SerializationInfo, context As Runtime.Serialization.StreamingContext)
         MyBase.New(info, context)
         _kind = info.GetValue("_kind", GetType(String))
-        _insert = CType(info.GetValue("_insert", GetType(Byte())), Byte())._deserialize(Of vdInsert)()
+        _insert = VDFTypes.Serialization._deserialize(Of vdInsert)(CType(info.GetValue("_insert", GetType(Byte())), Byte()))
         ' The block itself is not stored. It is looked up again by _kind in the active panel
         ' document, so that block must exist there at load time.
         _block = _ActiveDocPanel.Blocks.FindName(_kind) : _insert.Block = _block
@@ -43,7 +43,7 @@ Public Class Figure : Inherits Shape : Implements Runtime.Serialization.ISeriali
     ''' 
     Public Overrides Sub GetObjectData(info As Runtime.Serialization.SerializationInfo, context As Runtime.Serialization.StreamingContext) Implements Runtime.Serialization.ISerializable.GetObjectData
         MyBase.GetObjectData(info, context)
-        info.AddValue(nameOf(_kind), _kind) : info.AddValue(nameOf(_insert), _insert._serialize)
+        info.AddValue(nameOf(_kind), _kind) : info.AddValue(nameOf(_insert), VDFTypes.Serialization._serialize(_insert))
     End Sub
 #End Region
 

@@ -427,7 +427,7 @@ Public Class WorkindraraRo
 
                 ' For an RCBO, the residual current in mA is appended before the curve suffix.
                 ' Type 1 is not matched for RCBOs.
-                BrandName = BrandName & _device_information.get_IDn_RCD(Nothing) & "mA"
+                BrandName = BrandName & _device_information.IDn_RCD(Nothing) & "mA"
                 If _device_information.Description.Contains("Type B") Or _device_information.Description.Contains("Type 2") Or _device_information.Description.Contains("type B") Or _device_information.Description.Contains("type 2") Then
                     BrandName += " B"
                 ElseIf _device_information.Description.Contains("Type C") Or _device_information.Description.Contains("Type 3") Or
@@ -521,7 +521,7 @@ Public Class WorkindraraRo
             Dim SParRorBus As String = "BR"
             Dim _device As ElectricalOMCommon.DeviceIn = db.DeviceInRCD
             Dim _device_type As ElectricalOMCommon.DeviceType.EnumDeviceInType = _device.DeviceFamelyType
-            Dim _rcd_type As ElectricalOMCommon.Tree.EnumRCDClassification = db._incomer_rcd_classification_type
+            Dim _rcd_type As String = db._incomer_rcd_classification_type
 
             Dim BrandName As String = _device.Description
 
@@ -647,7 +647,7 @@ Public Class WorkindraraRo
                     Dim SparRorBus As String = "BR"
                     Dim _device As ElectricalOMCommon.DeviceIn = element.DeviceInRCD
                     Dim _device_type As ElectricalOMCommon.DeviceType.EnumDeviceInType = _device.DeviceFamelyType
-                    Dim _rcd_type As ElectricalOMCommon.Tree.EnumRCDClassification = element._rcd_classification_type
+                    Dim _rcd_type As String = element._rcd_classification_type
 
                     Dim BrandName As String = _device.Description
 
@@ -700,7 +700,7 @@ Public Class WorkindraraRo
                     Dim SparRorBus As String = "BR"
                     Dim _device As ElectricalOMCommon.DeviceIn = element.DeviceInRCD
                     Dim _device_type As ElectricalOMCommon.DeviceType.EnumDeviceInType = _device.DeviceFamelyType
-                    Dim _rcd_type As ElectricalOMCommon.Tree.EnumRCDClassification = element._rcd_classification_type
+                    Dim _rcd_type As String = element._rcd_classification_type
 
                     Dim BrandName As String = _device.Description
 
@@ -856,7 +856,7 @@ Public Class WorkindraraRo
                                     Dim prot As String = element.protection_description(False, False).Split("/")(0)
                                     DrawMCB_to_busbar(_device, element.Description, element.type, _item._internal_index, _item._side)
                                 Case ElectricalOMCommon.DeviceType.EnumDeviceInType.RCBO
-                                    Dim Idn As String = _device.get_IDn_RCD(Nothing) & "mA"
+                                    Dim Idn As String = _device.IDn_RCD(Nothing) & "mA"
                                     Dim prot As String = element.protection_description(False, False).Split("/")(0)
                                     Dim loca_brand As String = prot.Split(" "c)(1)
                                     DrawRCBO_to_busbar(_device, element.Description, element.type, _item._internal_index, _item._side)
@@ -937,7 +937,7 @@ Public Class WorkindraraRo
                             Dim dbRCDModuleNum As Integer = node.type + 1
                             Dim _device As ElectricalOMCommon.DeviceIn = node.DeviceInRCD
                             Dim _device_type As ElectricalOMCommon.DeviceType.EnumDeviceInType = _device.DeviceFamelyType
-                            Dim _rcd_type As ElectricalOMCommon.Tree.EnumRCDClassification = node._rcd_classification_type
+                            Dim _rcd_type As String = node._rcd_classification_type
 
                             Dim BrandName As String = _device.Description
 
@@ -1258,7 +1258,7 @@ Public Class WorkindraraRo
                                         dbIncomersModuleNum = dbIncomersModuleNum + 1
                                     End If
 
-                                    Dim Idn As String = db.DeviceInIncomerSC.get_IDn_RCD(Nothing) & "mA"
+                                    Dim Idn As String = db.DeviceInIncomerSC.IDn_RCD(Nothing) & "mA"
                                     Dim loca_brand As String = BrandName
 
                                     Call UpdatePosition(num, numOnCurrentRail, dbIncomersModuleNum, db.kind, ModuleType.RCBO)
@@ -1286,7 +1286,7 @@ Public Class WorkindraraRo
                             Dim SparRorBus As String = "BR"
                             Dim _device As ElectricalOMCommon.DeviceIn = element.DeviceInRCD
                             Dim _device_type As ElectricalOMCommon.DeviceType.EnumDeviceInType = _device.DeviceFamelyType
-                            Dim _rcd_type As ElectricalOMCommon.Tree.EnumRCDClassification = element._rcd_classification_type
+                            Dim _rcd_type As String = element._rcd_classification_type
 
                             Dim BrandName As String = _device.Description
 
@@ -1359,7 +1359,7 @@ Public Class WorkindraraRo
                             Dim SparRorBus As String = "BR"
                             Dim _device As ElectricalOMCommon.DeviceIn = element.DeviceInRCD
                             Dim _device_type As ElectricalOMCommon.DeviceType.EnumDeviceInType = _device.DeviceFamelyType
-                            Dim _rcd_type As ElectricalOMCommon.Tree.EnumRCDClassification = element._rcd_classification_type
+                            Dim _rcd_type As String = element._rcd_classification_type
 
                             Dim BrandName As String = _device.Description
 

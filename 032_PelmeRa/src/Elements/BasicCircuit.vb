@@ -510,7 +510,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             _no_layout_dependents_force = value
         End Set
     End Property
-    Public Property Copy() As Boolean
+    Public Property Copy() As Boolean Implements Primitives.CircuitOM.Copy
         Get
             Return _copy
         End Get

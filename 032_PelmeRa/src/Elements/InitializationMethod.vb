@@ -8,5 +8,9 @@ Public Enum InitializationMethod
     ForUndo = -1
     ' A copy made for a new supply (clone_for_new_supply): built as Normal is.
     FromCloning = 1
+    ' A copy of an element or of a board with its supplies (Functions._get_copy, clone_with_supplies).
+    Copy = 2
+    ' A copy that shares the source's objects (SourceToSupply's copy constructor).
+    CopyBegin = 3
 End Enum
 End Namespace

@@ -179,7 +179,7 @@ Namespace Groups
                     Dim _sb As SwitchBoardOM
 
                     For i = 0 To depth
-                        ai = wc(_index - i)
+                        ai = wc.Item(_index - i)
 
                         If ai Is Nothing Then
                             _sb = _all_containr(_index - i)
@@ -193,7 +193,7 @@ Namespace Groups
 
                             Dim a_atm = _sb.ActiveSwitchboard()
 
-                            If Functions._single_phase(a_atm.Phase) Then
+                            If Elements.Functions._single_phase(a_atm.Phase) Then
                                 Continue For
                             Else
                                 Return a_atm
@@ -204,7 +204,7 @@ Namespace Groups
                         ' A circuit sitting in the slot itself is returned whatever its phase. An
                         ' earlier circuit is returned only if it is multi-phase, because only then
                         ' does it reach this slot.
-                        If i = 0 Or Not Functions._single_phase(ai.Phase) Then
+                        If i = 0 Or Not Elements.Functions._single_phase(ai.Phase) Then
                             Return ai
 
                         End If
@@ -886,7 +886,7 @@ Namespace Groups
                         ' Adding 2 to the loop counter skips the two extra slots a three-phase
                         ' circuit takes up. The Next step then lands on the slot after it.
                         Select Case _phase
-                            Case Phase.none, Phase.one, Phase.two
+                            Case Phase.none, Phase.L1, Phase.L1L2
 
                             Case Phase.threeInv, Phase.threeNeg, Phase.threeSwap
                                 a += 2
@@ -923,7 +923,7 @@ Namespace Groups
                         _phase = _circuit.Phase
 
                         Select Case _phase
-                            Case Phase.none, Phase.one, Phase.two
+                            Case Phase.none, Phase.L1, Phase.L1L2
 
                             Case Phase.threeInv, Phase.threeNeg, Phase.threeSwap
                                 a += 2
@@ -964,7 +964,7 @@ Namespace Groups
                             _phase = _circuit.Phase
 
                             Select Case _phase
-                                Case Phase.none, Phase.one, Phase.two
+                                Case Phase.none, Phase.L1, Phase.L1L2
 
                                 Case Phase.threeInv, Phase.threeNeg, Phase.threeSwap
                                     a += 2
@@ -997,7 +997,7 @@ Namespace Groups
                         _phase = _circuit.Phase
 
                         Select Case _phase
-                            Case Phase.none, Phase.one, Phase.two
+                            Case Phase.none, Phase.L1, Phase.L1L2
 
                             Case Phase.threeInv, Phase.threeNeg, Phase.threeSwap
                                 a += 2

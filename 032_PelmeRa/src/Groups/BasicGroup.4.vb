@@ -297,7 +297,7 @@ Namespace Groups
             End Get
             Set(value As ConductorOM)
                 _check_undo()
-                _source(index) = value
+                _source.Conductor(index) = value
             End Set
         End Property
 
@@ -446,7 +446,7 @@ Namespace Groups
         Protected Property NeedsLayout(_side As FeederSide) As Boolean Implements GroupOM.NeedsLayout
             Get
                 Select Case _side
-                    Case FeederSide.SideOne
+                    Case FeederSide.One
                         Return _needs_layout_side_one
                     Case Else
                         Return _needs_layout_side_two
@@ -454,7 +454,7 @@ Namespace Groups
             End Get
             Set(value As Boolean)
                 Select Case _side
-                    Case FeederSide.SideOne
+                    Case FeederSide.One
                         _needs_layout_side_one = value
                     Case Else
                         _needs_layout_side_two = value

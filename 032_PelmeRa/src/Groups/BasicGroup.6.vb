@@ -82,7 +82,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
             Me.Source.NoLayoutDependentsForce = value
         End Set
     End Property
-    Public Property Copy As Boolean
+    Public Property Copy As Boolean Implements CircuitOM.Copy
         ''' <summary>
         ''' See the base class for more information
         ''' </summary>

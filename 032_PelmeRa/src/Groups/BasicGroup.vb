@@ -471,7 +471,7 @@ Namespace Groups
 
                                                 If skip_feeder = False Then
 
-                                                    switchboard(i).Internal._set_color(Color)
+                                                    switchboard(CUInt(i)).Internal._set_color(Color)
 
                                                 End If
 

@@ -45,7 +45,7 @@ Friend Class Functions
         result = _actual_store(idx + offset)
         If result IsNot Nothing Then
             Select Case result.Phase
-                Case Phase.PH1, Phase.PH1_Second, Phase.PH1_CT, Phase.THREEPHASE
+                Case Phase.L1, Phase.L2, Phase.L3, Phase.L1L2L3
                     Return result
                 Case Else
                     Return Nothing
@@ -57,7 +57,7 @@ Friend Class Functions
         result = _actual_store(idx + offset)
         If result IsNot Nothing Then
             Select Case result.Phase
-                Case Phase.PH1, Phase.PH1_Second, Phase.PH1_CT, Phase.THREEPHASE
+                Case Phase.L1, Phase.L2, Phase.L3, Phase.L1L2L3
                     Return result
                 Case Else
                     Return Nothing

@@ -103,7 +103,7 @@ Public Class ExtendedList
     <OnDeserialized>
     Public Sub _on_deserialized_callback(context As StreamingContext)
         ' _number_of_shapes counts the shapes whose ShapeDeserialized event is now watched.
-        For Each [single] In Me
+        For Each [single] As BaseShape In Me
             _number_of_shapes += 1
             AddHandler [single].ShapeDeserialized, AddressOf _deserialization_handler
         Next

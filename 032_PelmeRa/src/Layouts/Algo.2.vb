@@ -20,7 +20,7 @@ Namespace Layouts
             ''' direction, then back along the primary.
             ''' </summary>
             Public Shared Function _StacksOutline(sourcebox As Box, groupbox As Box) As PolyLine
-                Dim p000 = Primary.OriginPoint(sourcebox) + Secondary.OriginPoint(sourcebox)
+                Dim p000 = Primary.OriginPoint(sourcebox) + Secondary._orig(sourcebox)
 
                 Dim p001 = p000 + New gPoint(Primary.ProjectX(1) * groupbox.Width, Primary.ProjectY(1) * groupbox.Height, 0)
 

@@ -48,7 +48,7 @@ Partial Public Class Algo
                 Dim ns As gPoint = source_mid + other_off + _os + _ds
                 Dim dis As gPoint = ns - _original_hot_spot
                 _circuit(hspot:=False) = ns
-                _circuit.Displacement(hspot:=False) = dis
+                _circuit.Displacement(_cond:=False) = dis
             Next
         End Sub
         Public Shared Sub _LayoutDistributionCircuitsAutoModeComposite(_atoms As Container(Of CircuitOM), groupbox As Box, pX As Double, pY As Double, Optional reversed As Boolean = False)
@@ -121,7 +121,7 @@ Partial Public Class Algo
                 Dim final_center = _start_mid_pivot - Maxim_Height / 2 + _ss2 + _ds + _sr2 + _dr2
                 _cll(hspot:=False) = final_center
                 Dim disp = _cll(hspot:=False) - hsp
-                _cll.Displacement(hspot:=False) = disp
+                _cll.Displacement(_cond:=False) = disp
                 ' Any difference between the stored and the requested position is carried into the
                 ' offsets of later circuits.
                 Dim xxc = _cll(hspot:=False) - final_center

@@ -124,7 +124,7 @@ Partial Public Class Algo
             Dim _source = _info._source_group
             Dim _pad_from_supply As New gPoint(DiagonalLeadX * _source.PositionX,
                                                DiagonalLeadY * _source.PositionY, 0)
-            Dim _orig As gPoint = Secondary.OriginPoint(_info._preferred_box_for_pivoting)
+            Dim _orig As gPoint = Secondary._orig(_info._preferred_box_for_pivoting)
             Dim _orig_alt As gPoint = Secondary._orig_alt(_info._preferred_box_for_pivoting)
             Dim _to_orig = _orig - _pad
             Dim _to_orig_alt = _orig_alt - _pad
@@ -251,7 +251,7 @@ Partial Public Class Algo
             Dim _direction As Integer = Convert.ToInt16(_same_direction) + Convert.ToInt16(Not _same_direction) * (-1)
             ' The 0/1 factors select _orig_alt when the direction is the same and OriginPoint
             ' otherwise.
-            Dim _origin = Convert.ToInt16(_same_direction) * Secondary._orig_alt(_source.BoundingBox) + Convert.ToInt16(Not _same_direction) * Secondary.OriginPoint(_source.BoundingBox)
+            Dim _origin = Convert.ToInt16(_same_direction) * Secondary._orig_alt(_source.BoundingBox) + Convert.ToInt16(Not _same_direction) * Secondary._orig(_source.BoundingBox)
             Dim _processed_p1 As gPoint = Secondary._pivot(_Box, _same_direction)
             ' The pad length is the larger absolute component of _pad, laid along the diagonal pad
             ' and signed by _direction. For example, a pad of (0, -4) with direction -1 gives -4

@@ -72,7 +72,7 @@ Namespace Layouts
                                 If _o = Orientation.S Then
                                     _off = New gPoint(DiagonalLeadX * _layout.PositionX, DiagonalLeadY * _layout.PositionY, 0)
                                     If TypeOf _circuit Is SwitchBoardOM Then _bx = _circuit.BoundingBox
-                                    Dim _ori = Secondary.OriginPoint(_bx)
+                                    Dim _ori = Secondary._orig(_bx)
                                     Dim _oriAlt = Secondary._orig_alt(_bx)
                                     Dim _r3 = _ori - _way
                                     Dim _r4 = _oriAlt - _way

@@ -391,7 +391,7 @@ Namespace Layouts
             Return _retrieve_key(Me.Group, Me.Group._index_of(Me))
         End Function
 
-        Default Public Property ConductorPadding(ByVal _supply As CircuitOM, ByVal _index As UInt32) As gPoint Implements LayoutOM.ConductorPadding
+        Public Property ConductorPadding(ByVal _supply As CircuitOM, ByVal _index As UInt32) As gPoint Implements LayoutOM.ConductorPadding
             Get
                 Dim l As PaddingKey = Me._retrieve_key(_supply, _index)
                 If Me._conductor_padding.ContainsKey(l) Then

@@ -218,7 +218,7 @@ Namespace Layouts
                 With _position_info(index)
                     _circuit = ._circuit
                     If Not _circuit Is Nothing Then
-                        _single_phase_circuit = _circuit.Phase._single_phase
+                        _single_phase_circuit = Elements.Functions._single_phase(_circuit.Phase)
                         ' A multi-phase circuit occupies this position and the next two. For
                         ' example, a circuit at index 3 makes the loop resume at 6.
                         If Not _single_phase_circuit Then index += 2

@@ -449,7 +449,7 @@ Namespace Layouts
         ''' </summary>
         Protected Overridable Function _shift_phase(ByVal _circuit As Primitives.CircuitOM, ByRef _single_phase As Boolean, ByRef _phase As ElectricalOMCommon.Elements.Phase)
             _phase = _circuit.Phase
-            _single_phase = Elements._single_phase(_phase)
+            _single_phase = Elements.Functions._single_phase(_phase)
         End Function
 
         ''' <summary>
@@ -471,7 +471,7 @@ Namespace Layouts
                 ' And does not short-circuit, so all three containers are queried on every slot.
                 If Not (_atoms._available_index(_free_index, ph) And _managed_switchboards._available_index(_free_index, ph) And _all_switchboards._available_index(_free_index, ph)) Then
                     block = _circuit_extended_from_containers(_free_index, _atoms, _managed_switchboards, _all_switchboards)
-                    If Not block Is Nothing AndAlso Not Elements._single_phase(block.Phase) Then
+                    If Not block Is Nothing AndAlso Not Elements.Functions._single_phase(block.Phase) Then
                         _shift_step_size = 3
                         ph = ElectricalOMCommon.Elements.Phase.all
                     End If

@@ -251,7 +251,7 @@ Namespace Layouts
         ''' Nothing is recomputed while _no_regrow is set or the root container is copying or adding
         ''' multiple sources.
         ''' </summary>
-        Public Overridable Sub Regrow() Implements Primitives.ExposedLayoutOM.Regrow
+        Public Overrides Sub Regrow() Implements Primitives.ExposedLayoutOM.Regrow
             If _no_regrow Then Exit Sub
             If RootContainer.CopyingAddingMultiSources Then Exit Sub
             _Regrow()

@@ -149,7 +149,7 @@ Namespace Layouts
         End Function
         Public Overridable Function _Add(ByVal where As Primitives.CircuitOM) As UInteger
             Me._check_undo()
-            MyBase._Add(where)
+            MyBase.AddInternal(where)
             ' While copying, the terminal reset and preparations are skipped and only the initial
             ' layout runs.
             If (Not Me.Copying) Then
@@ -160,7 +160,7 @@ Namespace Layouts
         End Function
         Public Overridable Sub _Add(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger)
             Me._check_undo()
-            MyBase._Add(where, idx)
+            MyBase.AddInternal(where, idx)
             If (Not Me.Copying) Then
                 where.Terminal(Nothing, 0)
                 where.Internal._preparations()
@@ -218,7 +218,7 @@ Namespace Layouts
 
             Dim _index As Integer = Me._index_of(where)
             Dim _side As FeederSide = Me._side(_index)
-            MyBase._Cut(where, CUInt(_index))
+            MyBase.CutInternal(where, CUInt(_index))
             If (Me._condition_for_regrow_on_removal(where)) Then
                 Me.Regrow()
             ElseIf (Me._determine_run_layout_after_removal(where)) Then
@@ -231,7 +231,7 @@ Namespace Layouts
         Public Overridable Sub _Cut(ByVal where As Primitives.CircuitOM, ByVal _index As UInteger)
             Me._check_undo()
 
-            MyBase._Cut(where, _index)
+            MyBase.CutInternal(where, _index)
 
 
             Dim _side As PelmeRa.VDFTypes.FeederSide = Me._side(_index)

@@ -34,7 +34,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         '' COMPACTED MODE
         Dim to_distribution = Not node.isSwitchboard
 
-        Dim small3ph = node.type = element.types.panel_board_3ph
+        Dim small3ph = node.type = element.cnPh3
 
         Dim ways_per_module = If(small3ph, 1, 3)
 
@@ -134,7 +134,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
 
         'For each circuit, place them taking into account if they are distribution (3 slots) or switchboard (1 slot is needed)
         For Each cr As CircuitOM In circuitNodeList
-            Dim circuitIsSwitchboard As Boolean = getOrderPanelType.Invoke(cr).type = element.types.panel_board_3ph
+            Dim circuitIsSwitchboard As Boolean = getOrderPanelType.Invoke(cr).type = element.cnPh3
             Dim ways As Integer
             ' Slots follow list order. Example: the third circuit with three ways per module
             ' starts at slot 6.
@@ -367,7 +367,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
 
                     Dim r = indexCircuitMap(i)
                     Dim jumping As Integer
-                    If small3ph OrElse getOrderPanelType.Invoke(r).type = element.types.panel_board_3ph Then
+                    If small3ph OrElse getOrderPanelType.Invoke(r).type = element.cnPh3 Then
                         jumping = 1
                     Else
                         jumping = 3
@@ -462,7 +462,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
             Dim oldcircuitIndex = formerLayoutcircuitsOrderMap(cr)
 
             Dim toAdd As Integer
-            Dim circuitIsSwitchboard = getOrderPanelType.Invoke(cr).type = element.types.panel_board_3ph
+            Dim circuitIsSwitchboard = getOrderPanelType.Invoke(cr).type = element.cnPh3
             If small3ph OrElse circuitIsSwitchboard Then
                 toAdd = 1
             Else
@@ -562,7 +562,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
                 ' Three comma-separated parts are spread over the three ways, and the first part's
                 ' text before its first "." is repeated as a prefix. Example: "L1.1,2,3" gives
                 ' "L1.1", "L1.2", "L1.3". Any other text is copied to all three ways.
-                If CType(j.Key, element).type = element.types.panel_board_1ph AndAlso Not small3ph Then
+                If CType(j.Key, element).type = element.cnPh1 AndAlso Not small3ph Then
                     'component specific custom ways
                     Dim spl = child_name.Split(","c)
                     If spl.Length = 3 AndAlso Not small3Ph_m Then

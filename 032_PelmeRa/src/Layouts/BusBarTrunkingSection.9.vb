@@ -969,11 +969,11 @@ Namespace Layouts
             Select Case _single_ph()
                 Case False
                     Select Case _phase
-                        Case Phase.ThreePhaseIndividualL1
+                        Case Phase.L1
                             Return New UInteger() {1}
-                        Case Phase.ThreePhaseIndividualL2
+                        Case Phase.L2
                             Return New UInteger() {1}
-                        Case Phase.ThreePhaseIndividualL3
+                        Case Phase.L3
                             Return New UInteger() {1}
                         Case Else
                             Return MyBase._phase_indexes(_phase)

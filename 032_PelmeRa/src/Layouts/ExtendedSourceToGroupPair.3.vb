@@ -1207,15 +1207,15 @@ Namespace Layouts
                 Internal._copy_devices_at(_ptr_feeder, _u, _internal_index(_u), _prev_dev, _later_dev)
                 _prev_dev = _later_dev
 
-                Dim _item As CircuitOM = _first_half_atoms(_u)
+                Dim _item As CircuitOM = _first_half_atoms.Item(_u)
 
                 If _item Is Nothing Then
 
-                    _item = _first_half_managed_switchboards(_u)
+                    _item = _first_half_managed_switchboards.Item(_u)
 
                     If _item Is Nothing Then
 
-                        _item = _first_half_all_switchboards(_u)
+                        _item = _first_half_all_switchboards.Item(_u)
 
                     End If
 
@@ -1247,15 +1247,15 @@ Namespace Layouts
                     Internal._copy_devices_at(_ptr_feeder, _u, _internal_index(_idx), _prev_dev, _later_dev)
                     _prev_dev = _later_dev
 
-                    Dim _item As CircuitOM = _second_half_atoms(_u)
+                    Dim _item As CircuitOM = _second_half_atoms.Item(_u)
 
                     If _item Is Nothing Then
 
-                        _item = _second_half_managed_switchboards(_u)
+                        _item = _second_half_managed_switchboards.Item(_u)
 
                         If _item Is Nothing Then
 
-                            _item = _second_half_all_switchboards(_u)
+                            _item = _second_half_all_switchboards.Item(_u)
 
                         End If
 

@@ -2,12 +2,13 @@ Namespace Layouts
     ''' <summary>
     ''' Key of a layout's conductor paddings: the supply (or parent group) the padding belongs to
     ''' and the layout's index within it. Two keys are equal when they name the same supply object
-    ''' and the same index.
+    ''' and the same index. The layouts change a key's supply or index in place and then rebuild
+    ''' the dictionary (_recreate_conductor_padding).
     ''' </summary>
     <Serializable()>
     Public Class PaddingKey
-        Public ReadOnly _supply As Primitives.CircuitOM
-        Public ReadOnly _index As UInteger
+        Public _supply As Primitives.CircuitOM
+        Public _index As UInteger
 
         Public Sub New(ByVal _supply As Primitives.CircuitOM, ByVal _index As UInteger)
             Me._supply = _supply

@@ -67,7 +67,7 @@ Namespace Layouts
             Me._ReorientateDependent(who, 0)
             MyBase._Add(who, index)
         End Sub
-        Public Overridable Sub LayoutFinalCircuit(circuit As CircuitOM, Optional _handle_adjustment As Boolean = True)
+        Public Overrides Sub LayoutFinalCircuit(circuit As CircuitOM, Optional _handle_adjustment As Boolean = True)
             ' In compacted mode, only circuits with forced display are laid out.
             If Me.CompactedMode AndAlso Not circuit._forced_display Then Exit Sub
             Dim index As Int32 = [Atoms].IndexOf(circuit)
@@ -80,7 +80,7 @@ Namespace Layouts
             Me._handle_adjustment_dbs(True)
         End Sub
 
-        Public Overridable Sub LayoutFinalCircuit(circuit As CircuitOM, index As UInt32, Optional _handle_adjustment As Boolean = True)
+        Public Overrides Sub LayoutFinalCircuit(circuit As CircuitOM, index As UInt32, Optional _handle_adjustment As Boolean = True)
             If Me.CompactedMode AndAlso Not circuit._forced_display Then Exit Sub
             _playout_final_circuit(Me.Atoms, circuit, index, Me.Internal, Me.fpX, Me.fpY)
             Dim l As IEnumerable(Of CircuitOM) = Me.Atoms.Where(Function(_circuit)

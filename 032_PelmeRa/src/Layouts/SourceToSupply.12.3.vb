@@ -76,7 +76,7 @@ Namespace Layouts
         End Function
 
         Public Overridable Function clone_for_new_supply() As ExposedLayoutOM
-            Dim mine As ExposedLayoutOM = New SourceToSupply(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.ForSupply)
+            Dim mine As ExposedLayoutOM = New SourceToSupply(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.FromCloning)
             Return mine
         End Function
 

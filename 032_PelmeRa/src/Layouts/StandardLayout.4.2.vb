@@ -182,14 +182,14 @@ Namespace Layouts
             Dim _i_index As UInt32 = _internal_index(_index)
             Dim _side As FeederSide = Me._side(_index)
             Me.Internal._install_spare(_i_index, _label, _side)
-            Me._reset_all_connections_from_phase(_index:=_i_index, _phase:=_phase, _side:=_side)
+            Me._reset_all_connections_from_phase(_i_index, _phase, _side)
         End Sub
 
         Protected Overridable Sub _install_spd(_index As UInt32, _phase As ElectricalOMCommon.Elements.Phase, _label As String)
             Dim _i_index As UInt32 = _internal_index(_index)
             Dim _side As FeederSide = Me._side(_index)
             Me.Internal._install_spd(_i_index, _label, _phase, _side)
-            Me._reset_all_connections_from_phase(_index:=_i_index, _phase:=_phase, _side:=_side)
+            Me._reset_all_connections_from_phase(_i_index, _phase, _side)
         End Sub
 
         ''' <summary>
@@ -199,7 +199,7 @@ Namespace Layouts
             Dim _i_index As UInt32 = _internal_index(_index)
             Dim _side As FeederSide = Me._side(_index)
             Me.Internal._remove_spare(_i_index, _side)
-            Me._reset_all_connections_from_phase(_index:=_i_index, _phase:=_phase, _side:=_side)
+            Me._reset_all_connections_from_phase(_i_index, _phase, _side)
         End Sub
 
 #End Region

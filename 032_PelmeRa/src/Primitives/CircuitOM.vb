@@ -64,6 +64,8 @@ Public Interface CircuitOM
     'these are related with clipboard operations
     'the presence of these procedures here, means basically that Circuit class can copy itself
     Sub PrepareForCopy()
+    ''' <summary>True for a circuit made as a copy (pasted, or copied with its board).</summary>
+    Property Copy As Boolean
     ''' <summary>
     ''' DisablePrepareForCopy hands out a Guid and EnablePrepareForCopy takes one. Keep each pair of
     ''' calls matched on the same value.

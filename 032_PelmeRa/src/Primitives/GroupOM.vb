@@ -17,7 +17,7 @@ Namespace Primitives
 ''' figures and layers.
 ''' </summary>
 Public Interface GroupOM
-    Inherits BaseOM, CircuitOM
+    Inherits CircuitOM
     Inherits ExposedGroupOM
     ''' <summary>
     ''' The number and the single phase flag come back through the ByRef arguments.

@@ -282,10 +282,10 @@ Namespace Primitives
         Sub _internal_make_open(u As UInt32, following_path As Boolean)
 
         ''' <summary>
-        ''' As the default property it can be read as board(supply). The supply argument is
-        ''' required, and a type may have only one default property.
+        ''' The terminal where the board is placed against the given supply. It is not the
+        ''' default property: board(False) is the inherited Indexer, the board's origin.
         ''' </summary>
-        Default ReadOnly Property TerminalForPlacement(_supply As LayoutOM) As gPoint
+        ReadOnly Property TerminalForPlacement(_supply As LayoutOM) As gPoint
 
         Sub _origin_internal(_f As gPoint)
 

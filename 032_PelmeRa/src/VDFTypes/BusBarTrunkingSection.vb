@@ -222,7 +222,7 @@ Public Class BusBarTrunkingSection
             If Not ref Is Nothing AndAlso Not ref.Group Is Nothing AndAlso Not ref.Group._single_ph Then
                 'If circuit type is multibranch then at least one of the branches must be single phase...
 
-                If Elements._single_phase(_circuit.Phase) Then
+                If Elements.Functions._single_phase(_circuit.Phase) Then
                     _result = MyBase.Way(1, _side)
                 Else
                     _result = MyBase.Way(CType(_index, UShort), _side)
@@ -762,12 +762,12 @@ Public Class BusBarTrunkingSection
         End If
         Dim _wy_height = _get_way_height()
 
-        Dim _hvec = Layouts.Algo._horizontal._dyn(sourcebox)
+        Dim _hvec = Layouts.Algo._horizontal.DynamicPoint(sourcebox)
 
         ' The start point is the side's relative origin plus the horizontal origin of the box,
         ' moved vertically by _push.
         Dim _hpt = _r.OriginPoint(sourcebox)
-        _hpt += Layouts.Algo._horizontal.OriginPoint(sourcebox)
+        _hpt += Layouts.Algo._horizontal._orig(sourcebox)
 
         _hpt.y += _push
 

@@ -97,7 +97,7 @@ Namespace VDFTypes
         ''' </summary>
         Protected Overrides Function _height_scale_factor(_height_of_box As Double) As Double
             Select Case [ref].Phase
-                Case Phase._1, Phase._2, Phase._3
+                Case Phase.L1, Phase.L2, Phase.L3
                     If number_ways = 1 Then
                         Return 1.2
                     End If

@@ -433,7 +433,7 @@ Partial Public Class CustomFeeder
             Dim way_box As Box = CType(_ways.shapes(i), Rectangle).WorldBox
             ' The connection point adds half the cumulative extent to the two origins. For
             ' example, a DynamicPoint of (4,0) adds (2,0), which centres the device along the way.
-            _devices._connections(i) = _r.OriginPoint(way_box) + _d.OriginPoint(way_box) + _d.DynamicPoint(way_box) / 2
+            _devices._connections(i) = _r.OriginPoint(way_box) + _d._orig(way_box) + _d.DynamicPoint(way_box) / 2
             ' External devices get a new gPoint, so moving that point does not move the device
             ' connection.
             _external_devices._connections(i) = New gPoint(_devices._connections(i))
@@ -452,7 +452,7 @@ Partial Public Class CustomFeeder
 
             Dim way_box As Box = CType(_ways.shapes(CType(index, Integer)), Rectangle).WorldBox
             If suppress Then _devices._suppress_event = True
-            _devices._connections(CInt(index)) = _r.OriginPoint(way_box) + _d.OriginPoint(way_box) + _d.DynamicPoint(way_box) / 2
+            _devices._connections(CInt(index)) = _r.OriginPoint(way_box) + _d._orig(way_box) + _d.DynamicPoint(way_box) / 2
             _external_devices._connections(CInt(index)) = New gPoint(_devices._connections(CInt(index)))
             _devices._reposition(CType(index, UInt16))
             ' The flag always goes back to False afterwards, not to the value it had before.

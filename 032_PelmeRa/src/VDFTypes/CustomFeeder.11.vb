@@ -556,7 +556,7 @@ Namespace VDFTypes
 		End Function
 
 		''' <summary>
-		''' Phases A, B and C take the single point at idx, and phase E averages the points at idx
+		''' Phases A, B and C take the single point at idx, and three-phase (L1L2L3) averages the points at idx
 		''' to idx + 2. Any other phase returns Nothing.
 		''' </summary>
 		Protected Function _midpt(idx As UInteger, _pts() As gPoint, _phase As Phase)
@@ -567,7 +567,7 @@ Namespace VDFTypes
 					Return _avg(idx, _pts, 1)
 				Case Phase.C
 					Return _avg(idx, _pts, 1)
-				Case Phase.E
+				Case Phase.L1L2L3
 					Return _avg(idx, _pts, 3)
 			End Select
 		End Function

@@ -102,7 +102,7 @@ Namespace VDFTypes
             ' For each module, a true Item means its devices sit in _store (collapsed). Otherwise
             ' they are in _devices. Handlers go on whichever list holds them now.
             For _i As Integer = 0 To _devices._devices.Length - 1 Step 1
-                If _devices.Item(_i) Then
+                If _devices.Collapsed(_i) Then
                     _d = _devices._store(_i)
                 Else
                     _d = _devices._devices(_i)
@@ -123,7 +123,7 @@ Namespace VDFTypes
             _check_undo()
             Dim _d As LinkedList(Of BaseShape)
             For _i As Integer = 0 To _external_devices._devices.Length - 1 Step 1
-                If _external_devices.Item(_i) Then
+                If _external_devices.Collapsed(_i) Then
                     _d = _external_devices._store(_i)
                 Else
                     _d = _external_devices._devices(_i)
@@ -448,7 +448,7 @@ Namespace VDFTypes
         Public Overridable Function _expand_if_necessary(_index As UInt32, Optional side As FeederSide = FeederSide.One) As Boolean Implements Primitives.DeviceManager._expand_if_necessary
             ' Expands only when the way is currently collapsed (its devices are in _store). It
             ' then opens that way and the next two.
-            If _devices.Item(_index) Then
+            If _devices.Collapsed(_index) Then
                 _check_undo()
                 _expand(_index)
                 _expand(_index + 1)
@@ -471,7 +471,7 @@ Namespace VDFTypes
             ' Source and target use the same list kind, stored or live, chosen by the source way's
             ' state. The source then gets a fresh empty list so the two ways never share one, and
             ' modules are renumbered from 0.
-            If _devices.Item(_from_index) Then
+            If _devices.Collapsed(_from_index) Then
                 _devices._store(_to_index) = _devices._store(_from_index)
                 _conductor_extensions._store(_to_index) = _conductor_extensions._store(_from_index)
                 _reset_modules(_devices._store, 0)
@@ -524,8 +524,8 @@ Namespace VDFTypes
         Public Sub _draw_ways(_r As Relative, _ways As Collection, sourcebox As Box, _way_width As Double, _final_circuit_standard_breadth As Double)
             Dim blockDir = _r.ProjectX(1)
             Dim blockPer = _r.ProjectY(1)
-            _horizontal._dyn(sourcebox)
-            Dim x1 As gPoint = _r.OriginPoint(sourcebox) + _horizontal.OriginPoint(sourcebox)
+            _horizontal.DynamicPoint(sourcebox)
+            Dim x1 As gPoint = _r.OriginPoint(sourcebox) + _horizontal._orig(sourcebox)
             Dim r As Rectangle
             If _ways.shapes.Count > 1 Then
                 For _w As Integer = 0 To _ways.shapes.Count - 1 Step 1

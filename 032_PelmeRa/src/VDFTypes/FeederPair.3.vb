@@ -99,14 +99,14 @@ Namespace VDFTypes
             ' are laid out with the mirror of _orientation.
             If _devices_b IsNot Nothing AndAlso _devices_b._prepared Then
                 _check_undo_ecs_matrix()
-                _prepare_list_for_transformation(_devices_b, _mirror(_orientation))
+                _prepare_list_for_transformation(_devices_b, Layouts.Algo._mirror(_orientation))
             End If
         End Sub
 
         Protected Sub _prepare_external_devices_b()
             If _external_devices_b IsNot Nothing AndAlso _external_devices_b._prepared Then
                 _check_undo_ecs_matrix()
-                _prepare_list_for_transformation(_external_devices_b, _mirror(_orientation))
+                _prepare_list_for_transformation(_external_devices_b, Layouts.Algo._mirror(_orientation))
             End If
         End Sub
 
@@ -148,7 +148,7 @@ Namespace VDFTypes
             ' ignored.
             If MyBase.IsDocumentRegister Then
                 _check_undo_ecs_matrix()
-                _prepare_device_for_transformation_internal(_devices_b, device, _mirror(_orientation))
+                _prepare_device_for_transformation_internal(_devices_b, device, Layouts.Algo._mirror(_orientation))
             End If
         End Sub
 

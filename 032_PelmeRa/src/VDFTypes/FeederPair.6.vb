@@ -348,7 +348,7 @@ Partial Public Class FeederPair
         _major_len = _horizontal.DynamicPoint(sourcebox)
         Dim _major_pt As gPoint
         _major_pt = _r.OriginPoint(sourcebox)
-        _major_pt += _horizontal.OriginPoint(sourcebox)
+        _major_pt += _horizontal._orig(sourcebox)
         Dim _major_mult = 1
         Dim _cur_major_pt As gPoint
         _cur_major_pt = _major_pt.Clone

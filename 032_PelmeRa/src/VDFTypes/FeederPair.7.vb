@@ -15,14 +15,14 @@ Partial Public Class FeederPair
     Inherits MixedFeeder
 
     ''' <summary>
-    ''' Only FeederSide.None (passed to the base) and FeederSide.Two are handled. Any other side
+    ''' Only FeederSide.One (passed to the base) and FeederSide.Two are handled. Any other side
     ''' value changes nothing beyond the undo check.
     ''' </summary>
     Public Overrides Sub _resize(ByVal u As UInt32, Optional side As FeederSide = 0)
 
         _check_undo()
 
-        If side = FeederSide.None Then
+        If side = FeederSide.One Then
             MyBase._resize(u, side)
             Return
         ElseIf side = FeederSide.Two Then
@@ -458,7 +458,7 @@ Partial Public Class FeederPair
 
         _check_undo()
 
-        If side = FeederSide.None Then
+        If side = FeederSide.One Then
             _conductor_extensions = _default_devices(_number_ways, side)
 
         ElseIf side = FeederSide.Two Then

@@ -141,10 +141,10 @@ Namespace VDFTypes
             'ask the auto alignment to cope with it   
             'After the automatically calculated alignment has been applied, 
             'I want to reset the x or y of the tap point. 
-            If Tag(0).Internal._underlying_figure_from_source.VertexList.Count > 1 Then
+            If [ref](0).Internal._underlying_figure_from_source.VertexList.Count > 1 Then
                 _check_undo()
-                Dim original As gPoint = New gPoint(Tag(0))
-                Dim _p As gPoint = Tag(0).Internal.StartOnDrawing
+                Dim original As gPoint = New gPoint([ref](0).origin)
+                Dim _p As gPoint = [ref](0).Internal.StartOnDrawing
 
 
                 Dim _x As Double
@@ -197,14 +197,14 @@ Namespace VDFTypes
 
                 ' The displacement is measured from the origin as it was before this call. Manual
                 ' mode is set before Update so that Update uses the forced path.
-                Tag(0).origin = _neworiging
-                Tag(0).Displacement = _neworiging - original
-                Tag(0).IsManualMode = True 'set all changes in the path manually
-                Tag(0).Update()
+                [ref](0).origin = _neworiging
+                [ref](0).Displacement = _neworiging - original
+                [ref](0).IsManualMode = True 'set all changes in the path manually
+                [ref](0).Update()
 
                 ' The layout must rerun after the tag changes, and the conductor is redrawn last.
-                Tag._RunLayout(True)
-                Tag.RaiseDrawConductor()
+                [ref]._RunLayout(True)
+                [ref].RaiseDrawConductor()
 
             End If
         End Sub
@@ -481,7 +481,7 @@ Namespace VDFTypes
             _check_undo()
             ' Undo is recorded before the receiver is mirrored and the dependents are laid out
             ' tentatively.
-            Dim _rel As Relative = _mirror(_receiver_orientation)
+            Dim _rel As Relative = Layouts.Algo._mirror(_receiver_orientation)
             _layout_dependents_receiver_tentatively(_rel)
         End Sub
 

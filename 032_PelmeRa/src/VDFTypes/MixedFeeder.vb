@@ -388,7 +388,7 @@ Namespace VDFTypes
 
                     Dim _switchboard As SwitchBoardOM = CType(_circuit, SwitchBoardOM)
                     If _switchboard.LayoutManager Is Nothing Then Exit Sub
-                    way_connection = Function() CType(_switchboard.Switchboards(_switchboard.LayoutManagerSupplyIndex), SwitchBoardOM)(CType(Me.ref.Group, LayoutOM))
+                    way_connection = Function() CType(_switchboard.Switchboards(_switchboard.LayoutManagerSupplyIndex), SwitchBoardOM).TerminalForPlacement(CType(Me.ref.Group, LayoutOM))
                     extension_entry = Function() _switchboard.Switchboards(_switchboard.LayoutManagerSupplyIndex).Terminal(CType(Me.ref.Group, LayoutOM), 0)
                 Else
                     _circuit = _feeder.ref.Group
@@ -980,7 +980,7 @@ Namespace VDFTypes
             Dim wdth As gPoint = gr.DynamicPoint(sourcebox)
 
             Dim _ps0 As gPoint = _r.OriginPoint(sourcebox)
-            _ps0 = _ps0 + gr.OriginPoint(sourcebox)
+            _ps0 = _ps0 + gr._orig(sourcebox)
 
 
             Dim i As Int32 = 1

@@ -463,8 +463,8 @@ Namespace VDFTypes
         Public Shared Sub _draw_ways_inverter(_r As Relative, _ways As Collection, sourcebox As Box, IsConnection As Boolean, Phase As Integer)
             Dim oWidth = _horizontal.ProjectX(1)
             Dim oHeight = _horizontal.ProjectY(1)
-            Dim dSrc As gPoint = _horizontal._dyn(sourcebox)
-            Dim origSrc As gPoint = _r.OriginPoint(sourcebox) + _horizontal.OriginPoint(sourcebox)
+            Dim dSrc As gPoint = _horizontal.DynamicPoint(sourcebox)
+            Dim origSrc As gPoint = _r.OriginPoint(sourcebox) + _horizontal._orig(sourcebox)
             Dim cnt As Integer = _ways.shapes.Count
             ' The tiny width and height make each rectangle effectively a point marker.
             Dim dFactor = 0.000001

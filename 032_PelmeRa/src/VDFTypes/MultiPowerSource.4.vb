@@ -18,8 +18,8 @@ Namespace VDFTypes
   Public Shared Overloads Sub _draw_ways(_r As Algo.Relative, _ways As Collection, sourcebox As Box, IsConnection As Boolean, Phase As Integer)
    Dim r = Algo._horizontal.ProjectX(1)
    Dim pY = Algo._horizontal.ProjectY(1)
-   Dim hdyn As gPoint = Algo._horizontal._dyn(sourcebox)
-   Dim p As gPoint = _r.OriginPoint(sourcebox) + Algo._horizontal.OriginPoint(sourcebox)
+   Dim hdyn As gPoint = Algo._horizontal.DynamicPoint(sourcebox)
+   Dim p As gPoint = _r.OriginPoint(sourcebox) + Algo._horizontal._orig(sourcebox)
    Dim ls = _ways.shapes.Count, epsilon = 0.000001
    Dim _O As New gPoint
    If r = 0 Then

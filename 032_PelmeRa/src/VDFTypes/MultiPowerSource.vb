@@ -93,7 +93,7 @@ Namespace VDFTypes
         Public Function _position_coupled_isolator_next() As UInteger
             ' A reversed arrangement uses the plain device slot rules instead of the coupled ones.
             ' All the _position_* functions below follow this pattern for their own list.
-            If Not _coupled_devices_b.Reversed Then
+            If Not DirectCast(_coupled_devices_b, ReversibleArrangement).Reversed Then
                 Return _position_coupled_isolator(_coupled_devices_b.ElementAtOrDefault(0))
             Else
                 Return _position_isolator(_coupled_devices_b.ElementAtOrDefault(0))
@@ -101,7 +101,7 @@ Namespace VDFTypes
         End Function
 
         Public Function _position_coupled_sc_next() As UInteger
-            If Not _coupled_devices_b.Reversed Then
+            If Not DirectCast(_coupled_devices_b, ReversibleArrangement).Reversed Then
                 Return _position_coupled_cpd(_coupled_devices_b.ElementAtOrDefault(0))
             Else
                 Return _position_cpd(_coupled_devices_b.ElementAtOrDefault(0))
@@ -109,7 +109,7 @@ Namespace VDFTypes
         End Function
 
         Public Function _position_coupled_conductor_next() As UInteger
-            If Not _coupled_devices_b.Reversed Then
+            If Not DirectCast(_coupled_devices_b, ReversibleArrangement).Reversed Then
                 Return _position_coupled_conductor(_coupled_devices_b.ElementAtOrDefault(0))
             Else
                 Return _position_conductor(_coupled_devices_b.ElementAtOrDefault(0))
@@ -117,7 +117,7 @@ Namespace VDFTypes
         End Function
 
         Public Function _position_coupled_earth_next() As UInteger
-            If Not _coupled_devices_b.Reversed Then
+            If Not DirectCast(_coupled_devices_b, ReversibleArrangement).Reversed Then
                 Return _position_coupled_rcd(_coupled_devices_b.ElementAtOrDefault(0))
             Else
                 Return _position_rcd(_coupled_devices_b.ElementAtOrDefault(0))
@@ -125,7 +125,7 @@ Namespace VDFTypes
         End Function
 
         Public Function _position_coupled_isolator_previous() As UInteger
-            If Not _coupled_devices_a.Reversed Then
+            If Not DirectCast(_coupled_devices_a, ReversibleArrangement).Reversed Then
                 Return _position_coupled_isolator(_coupled_devices_a.ElementAtOrDefault(0))
             Else
                 Return _position_isolator(_coupled_devices_a.ElementAtOrDefault(0))
@@ -133,7 +133,7 @@ Namespace VDFTypes
         End Function
 
         Public Function _position_coupled_sc_previous() As UInteger
-            If Not _coupled_devices_a.Reversed Then
+            If Not DirectCast(_coupled_devices_a, ReversibleArrangement).Reversed Then
                 Return _position_coupled_cpd(_coupled_devices_a.ElementAtOrDefault(0))
             Else
                 Return _position_cpd(_coupled_devices_a.ElementAtOrDefault(0))
@@ -141,7 +141,7 @@ Namespace VDFTypes
         End Function
 
         Public Function _position_coupled_earth_previous() As UInteger
-            If Not _coupled_devices_a.Reversed Then
+            If Not DirectCast(_coupled_devices_a, ReversibleArrangement).Reversed Then
                 Return _position_coupled_rcd(_coupled_devices_a.ElementAtOrDefault(0))
             Else
                 Return _position_rcd(_coupled_devices_a.ElementAtOrDefault(0))
@@ -149,7 +149,7 @@ Namespace VDFTypes
         End Function
 
         Public Function _position_coupled_conductor_previous() As UInteger
-            If Not _coupled_devices_a.Reversed Then
+            If Not DirectCast(_coupled_devices_a, ReversibleArrangement).Reversed Then
                 Return _position_coupled_conductor(_coupled_devices_a.ElementAtOrDefault(0))
             Else
                 Return _position_conductor(_coupled_devices_a.ElementAtOrDefault(0))
