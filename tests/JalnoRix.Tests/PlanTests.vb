@@ -13,19 +13,20 @@ Imports Xunit
 ''' The floor-plan designer, made and set up as the project window makes it (New PlanDesign, Init)
 ''' in a window of its own.
 ''' </summary>
-Public Class PlanTests
+Partial Public Class PlanTests
 
     Shared Sub New()
         UseScratchDataFolder()
     End Sub
 
-    Private Shared Function NewPlan(host As Form, Optional fromOpen As Boolean = False) As PlanDesign
+    Private Shared Function NewPlan(host As Form, Optional fromOpen As Boolean = False, Optional main As TestMain = Nothing, Optional viewer As Object = Nothing) As PlanDesign
         Dim p As New PlanDesign()
         host.Controls.Add(p)
         p.Dock = DockStyle.Fill
-        Dim main As New TestMain With {.FromOpen = fromOpen}
+        If main Is Nothing Then main = New TestMain
+        main.FromOpen = fromOpen
         ElectricalOMCommon.Functions._GlobalData = New GlobalData(New TestMainForm With {.ActiveMain = main})
-        p.Init(main, Nothing)
+        p.Init(main, viewer)
         host.Show()
         Application.DoEvents()
         Return p
