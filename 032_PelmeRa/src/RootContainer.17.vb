@@ -524,7 +524,7 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
     ''' For a switchboard, returns the conductor at the supply's index. Otherwise, or when the
     ''' supply is not found, it returns index 0. Any failure returns Nothing.
     ''' </summary>
-    Private Shared Function _incoming_conductor_of(_circuit As CircuitOM, _supply As CircuitOM) As ConductorOM
+    Friend Shared Function _incoming_conductor_of(_circuit As CircuitOM, _supply As CircuitOM) As ConductorOM
         Try
             Dim swbd As SwitchBoardOM = TryCast(_circuit, SwitchBoardOM)
             If swbd IsNot Nothing Then

@@ -323,7 +323,7 @@ Namespace Layouts
 
                 If _bs0 IsNot Nothing Then
                     Dim _displacement_0 = _get_offset_for_placement(_box, _o0.Internal, _orientation, _bs0.TrunkOrientation)
-                    _o0._Displacement(False) += _displacement_0
+                    _o0(False) += _displacement_0
                     _o0.Displacement(False) = _displacement_0
                     _o0.Update()
                 End If
@@ -336,7 +336,7 @@ Namespace Layouts
 
                     If _bs1 IsNot Nothing Then
                         Dim _displacement_1 = _get_offset_for_placement(_box, _o1.Internal, _orientation, _bs1.TrunkOrientation)
-                        _o1._Displacement(False) += _displacement_1
+                        _o1(False) += _displacement_1
                         _o1.Displacement(False) = _displacement_1
                         _o1.Update()
 
@@ -351,7 +351,7 @@ Namespace Layouts
 
                             If _bs2 IsNot Nothing Then
                                 Dim _displacement_2 = _get_offset_for_placement(_box, _o2.Internal, _orientation, _bs2.TrunkOrientation)
-                                _o2._Displacement(False) += _displacement_2
+                                _o2(False) += _displacement_2
                                 _o2.Displacement(False) = _displacement_2
                                 _o2.Update()
                             End If

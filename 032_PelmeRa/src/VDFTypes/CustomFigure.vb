@@ -600,7 +600,7 @@ Namespace VDFTypes
             Dim _inv_ecs_internal As Matrix
             _get_block_labels()
             For Each _label As vdMText In _block_labels
-                _prepare_label_for_transformation_internal(_label, AddressOf _do_nothing, _inv_ecs_internal, False, _ecs_matrix, _self, False, True)
+                _prepare_label_for_transformation_internal(_label, False, _ecs_matrix)
             Next
         End Sub
         ''' <summary>
