@@ -2,7 +2,7 @@
 ''' Compares objects by reference (the framework's own comparer of this name is not public on
 ''' .NET Framework).
 ''' </summary>
-Friend NotInheritable Class ReferenceEqualityComparer
+Public NotInheritable Class ReferenceEqualityComparer
     Implements IEqualityComparer(Of Object)
 
     Public Shared ReadOnly Property Instance As New ReferenceEqualityComparer()

@@ -395,7 +395,7 @@ Partial Class RootContainer
         ' CInt throws OverflowException for an index above Integer.MaxValue.
         void._val = CInt(index)
         coord(0) = void
-        who.coord_no_order = coord
+        CType(who, CircuitOM).coord_no_order = coord
     End Sub
 
     Public ReadOnly Property Layer() As vdLayer

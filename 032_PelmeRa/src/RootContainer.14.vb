@@ -297,7 +297,7 @@ Partial Public Class RootContainer
 
     Private Sub _recreate_trackbar_values_after_deserialization()
         If _numbered_trackbar_values_dictionary IsNot Nothing Then
-            For Each int In _numbered_trackbar_values_dictionary.Keys
+            For Each int As Integer In _numbered_trackbar_values_dictionary.Keys
                 _layers_trackbar_values_dictionary(_obtain_layer_from_id(int)) = _numbered_trackbar_values_dictionary(int)
             Next
             ' Cleared and set to Nothing so the id-to-layer conversion happens only once per load.

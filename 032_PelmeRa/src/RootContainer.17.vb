@@ -151,7 +151,7 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
 
         Dim swbd = _group.ListAllSwitchboards(0)
         If swbd IsNot Nothing Then
-            swbd.CheckFixLayoutManager()
+            CType(swbd, SwitchBoardOM).CheckFixLayoutManager()
             Dim index As Int32 = 0
             swbd.Internal._find_and_remove_switch(index)
 
@@ -319,7 +319,7 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
 
     Public Sub _copy_coupling_switboard(parent_switchboad As SwitchBoardOM, install_right As Boolean, given_node As DistributionBoard)
         ' Defaults to bottom when the parent's orientation is none of top, right or left.
-        Dim _ref = Layouts.Algo._bottom
+        Dim _ref As Layouts.Algo.Relative = Layouts.Algo._bottom
         If parent_switchboad.LayoutOrientation Is GetType(Layouts.Algo.Top) Then
             _ref = Layouts.Algo._top
         ElseIf parent_switchboad.LayoutOrientation Is GetType(Layouts.Algo.Right) Then
@@ -337,7 +337,7 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
         ' takes the parent's origin and the parent is installed after it.
         If install_right Then
             parent_switchboad._install_next_switchboard(_node.ExtendedTag)
-            parent_switchboad._close_next_switch()
+            parent_switchboad._close_next_switch(True)
         Else
             'copy the origin first!
             Dim _origin As Object = DirectCast(parent_switchboad, LayoutOM).Origin.Clone

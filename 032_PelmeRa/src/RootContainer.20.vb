@@ -569,8 +569,8 @@ Partial Public Class RootContainer
                     If _top IsNot Nothing AndAlso Not TypeOf _top Is BusBarTrunkingSectionOM AndAlso
                         Not TypeOf _top Is BusBarTrunkingSystemOM AndAlso
                         Not TypeOf _top Is SingleSourceOM Then
-                        If _top.Layer Is _extended_main.Layer Then
-                            If _extended_main._acting_extension Then
+                        If _top.Layer Is DirectCast(_extended_main, SwitchBoardOM).Layer Then
+                            If DirectCast(_extended_main, SwitchBoardOM)._acting_extension Then
                                 _fun.Add(New Object() {"Force normal layout", True})
                             Else
                                 ' Forcing extension layout is refused for untethered circuits,

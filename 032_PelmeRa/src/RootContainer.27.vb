@@ -295,7 +295,7 @@ Partial Public Class RootContainer
         Next
         Return available.ToArray()
     End Function
-    Function _available_switchboards(ByVal _switchboard As SwitchBoardOM, ByVal _after As Boolean, ByVal _list_exists() As ComparableBaseOM) As ComparableBaseOM()
+    Function _available_switchboards(ByVal _switchboard As SwitchBoardOM, ByVal _after As Boolean, Optional ByVal _list_exists() As ComparableBaseOM = Nothing) As ComparableBaseOM()
         _switchboard._single_ph()
         Dim _central_switchboard As SwitchBoardOM = _switchboard._obtain_central_switchboard()
 
@@ -326,7 +326,7 @@ Partial Public Class RootContainer
                 If sb Is Nothing Then Continue For
                 If sb.Phase <> _switchboard.Phase Then Continue For
                 If _central_switchboard._switchboard_already_appears_in_coupling_arrangement(sb) Then Continue For
-                If v.Layer IsNot _switchboard.Layer Then Continue For
+                If sb.Layer IsNot _switchboard.Layer Then Continue For
                 ' The candidate's opposite side must be free. Coupling after needs a candidate not
                 ' coupled previously, and the reverse for coupling before.
                 If Not ((_after AndAlso Not sb._coupled_previously) Or (Not _after AndAlso Not sb._coupled_after)) Then Continue For

@@ -142,7 +142,7 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
         Return If(_owner IsNot Nothing AndAlso CType(_owner, System.Windows.Forms.TreeNode).TreeView IsNot Nothing, _owner, Nothing)
     End Function
 
-    Public Function TieOfSwitch(ByVal g As Object, ByVal grip_index As Integer, ByRef _end As SwitchBoardOM) As TieConnection
+    Public Function TieOfSwitch(ByVal g As Object, ByVal grip_index As Integer, Optional ByRef _end As SwitchBoardOM = Nothing) As TieConnection
         ' Cleared first so _end is Nothing on every early return.
         _end = Nothing
         Dim _board As SwitchBoardOM = TryCast(g, SwitchBoardOM)

@@ -281,12 +281,12 @@ Partial Public Class RootContainer
                             ' the later assignment of BasePoint cannot change the saved value.
                             ' IsManualMode is also read here and written back after, so the
                             ' reorientation leaves the mode as it was.
-                            Dim oldbase As New gPoint(CType(State.Extra, BaseOM).BasePoint)
+                            Dim oldbase As New gPoint(CType(State.Extra, BaseOM)(False))
                             Dim ismanual As Boolean = CType(State.Extra, CircuitOM).IsManualMode
                             State.Container._reorientate(CType(State.Extra, LayoutOM), LayoutModificationKind.Left, True, False)
-                            Dim newbase As New gPoint(CType(State.Extra, BaseOM).BasePoint)
+                            Dim newbase As New gPoint(CType(State.Extra, BaseOM)(False))
 
-                            CType(State.Extra, BaseOM).BasePoint = oldbase
+                            CType(State.Extra, BaseOM)(False) = oldbase
                             ' The base point is put back and the difference is stored as
                             ' Displacement, so the circuit keeps its place on the page while its
                             ' ways come out reversed. For example, an old base of (10, 0) and a
@@ -1764,7 +1764,7 @@ Partial Public Class RootContainer
 
                             scmd.HideMenus()
                             scmd.SymbolsLibraryControl1.ForSelection = True
-                            scmd.AssignDocComponent(State.Container._schematics_control.SymbolsLibraryControl.SymbolsDocumentComponent)
+                            scmd.AssignDocComponent(State.Container._schematics_control._SymbolsLibraryControl.SymbolsDocumentComponent)
                             scmd.SymbolsLibraryControl1.LoadSymbols()
                             scmd.SymbolsLibraryControl1.ForSelectionLibrary = scmd
                             scmd.SymbolsLibraryControl1.SchematicControl = State.Container._schematics_control

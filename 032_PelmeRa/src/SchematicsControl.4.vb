@@ -170,12 +170,12 @@ Partial Public Class SchematicsControl
                 selected_node.ExtendedTag.Layer Is _layers_box.SelectedItem.Tag Then
                     If effective_node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.normal Then
                         If (CBool(effective_node.ExtendedTag._forced_display) OrElse
-                                effective_node.Floating OrElse
+                                CType(effective_node, ElectricalOMCommon.element).Floating OrElse
                                 (Not effective_node.ExtendedTag._hidden_for_normal_mode And
                                 Not effective_node.Parent.ExtendedTag.CompactedMode)) Then
                             ' Nodes of kind "1000" take their box from the parent's source
                             ' rather than from their own tag.
-                            If effective_node._kind <> "1000" Then
+                            If CType(effective_node, ElectricalOMCommon.element)._kind <> "1000" Then
                                 Dim box = CType(selected_node.ExtendedTag.Internal._BoxDB, Box)
                                 If Not box Is Nothing Then
                                     render.PushPenstyle(Color.Fuchsia, True, 30)

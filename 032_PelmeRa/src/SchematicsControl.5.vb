@@ -314,7 +314,7 @@ Partial Public Class SchematicsControl
     End Function
 
     Private Function ViewportShowPage(page As vdLayer) As Object Implements IViewportHost.ViewportShowPage
-        Dim open As vdLayer = _vpOpenPage()
+        Dim open As vdLayer = ViewportOpenPage()
         ' Returns Nothing for no page or the page already open; ViewportRestorePage then
         ' returns without doing anything.
         If page Is Nothing OrElse page Is open Then Return Nothing
@@ -387,7 +387,7 @@ Partial Public Class SchematicsControl
     Private Sub _vpTraceShown(open As vdLayer, page As vdLayer)
         Try
             If page Is Nothing Then Return
-            Dim sb As New System.Text.StringBuilder("pick on page " & _vpPageKey(page) & " (" & page.Name & ") from " & _vpPageKey(open) & ":")
+            Dim sb As New System.Text.StringBuilder("pick on page " & ViewportPageKey(page) & " (" & page.Name & ") from " & ViewportPageKey(open) & ":")
             For Each ly As vdLayer In ActiveDoc.Layers
                 If ly Is Nothing Then Continue For
                 Dim n As Integer = 0

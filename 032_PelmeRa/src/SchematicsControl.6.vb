@@ -176,7 +176,7 @@ Partial Public Class SchematicsControl
         ' key.
         If page Is Nothing Then Return ""
 
-        For Each kvp In Me._vpPages
+        For Each kvp In Me.ViewportPages()
             If kvp.Value Is page Then Return kvp.Key
         Next
 
@@ -186,7 +186,7 @@ Partial Public Class SchematicsControl
     Private Function ViewportPageOfKey(key As String) As MiviTro.Professional.vdPrimaries.vdLayer Implements IViewportHost.ViewportPageOfKey
         ' An empty or null key never matches a page.
         If String.IsNullOrEmpty(key) Then Return Nothing
-        For Each kvp In Me._vpPages
+        For Each kvp In Me.ViewportPages()
             If kvp.Key = key Then Return kvp.Value
         Next
         Return Nothing

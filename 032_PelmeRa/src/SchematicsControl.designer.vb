@@ -308,7 +308,7 @@ Partial Public Class SchematicsControl
 
         SplitContainer1.Panel2.Controls.Add(VdFramedControl1)
 
-        SplitContainer1.Size = New Size(597, 426)
+        SplitContainer1.Size = New System.Drawing.Size(597, 426)
         SplitContainer1.SplitterDistance = 75
         SplitContainer1.SplitterWidth = 3
         SplitContainer1.TabIndex = 5
@@ -325,7 +325,7 @@ Partial Public Class SchematicsControl
         _DrawingCommands.mLineWeightComboBox = Nothing
 
         _DrawingCommands.Name = "_DrawingCommands"
-        _DrawingCommands.Size = New Size(595, 99)
+        _DrawingCommands.Size = New System.Drawing.Size(595, 99)
         _DrawingCommands.TabIndex = 0
         '
         'SchematicsControl

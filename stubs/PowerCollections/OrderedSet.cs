@@ -68,6 +68,15 @@ namespace Wintellect.PowerCollections
             return true;
         }
 
+        public int RemoveMany(IEnumerable<T> collection)
+        {
+            if (collection == null) throw new ArgumentNullException(nameof(collection));
+            int count = 0;
+            // a copy first, so that a set can remove itself
+            foreach (var item in new List<T>(collection)) if (Remove(item)) count++;
+            return count;
+        }
+
         public void Clear() => _items.Clear();
 
         public bool Contains(T item) => _items.BinarySearch(item, _comparer) >= 0;

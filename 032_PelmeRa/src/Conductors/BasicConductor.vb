@@ -52,7 +52,7 @@ Namespace Conductors
 
 #Region "Root"
 
-        Public WriteOnly Property _Document() As vdDocument
+        Public WriteOnly Property _Document() As vdDocument Implements ConductorOM._Document
             Set(ByVal value As vdDocument)
                 Me.Doc = value
             End Set
@@ -95,7 +95,7 @@ Namespace Conductors
             End If
         End Sub
 
-        Public Property Circuit() As CircuitOM
+        Public Property Circuit() As CircuitOM Implements ConductorOM.Circuit
             Get
                 Return _circuit
             End Get

@@ -193,7 +193,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             End If
         End Set
     End Property
-    Public Property _hidden_for_presentation_mode As Boolean
+    Public Property _hidden_for_presentation_mode As Boolean Implements Primitives.CircuitOM._hidden_for_presentation_mode
         Get
             Return __hidden_for_presentation_mode
         End Get
@@ -478,7 +478,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             _retain_orientation = value
         End Set
     End Property
-    Public Property NoRegrow() As Boolean
+    Public Property NoRegrow() As Boolean Implements Primitives.CircuitOM.NoRegrow
         Get
             Return _no_regrow
         End Get
@@ -501,7 +501,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             End If
         End Set
     End Property
-    Public Property NoLayoutDependentsForce As Boolean
+    Public Property NoLayoutDependentsForce As Boolean Implements Primitives.CircuitOM.NoLayoutDependentsForce
         Get
             Return _no_layout_dependents_force
         End Get

@@ -359,7 +359,7 @@ Namespace Elements
             If (Internal._find_switch_closed(index, _possible_index) OrElse Internal._find_switch_opened(index, _possible_index)) AndAlso _possible_index IsNot Nothing Then
                 _lindex = _possible_index + 1
             End If
-            IncomerIsolatorHandler(node, index)
+            IncomerIsolatorHandler(node, CUInt(index))
             If TypeOf node Is DistributionBoard AndAlso CType(node, DistributionBoard).GEMCReader IsNot Nothing AndAlso CType(node, DistributionBoard).GEMCReader.ShowOnSchematics Then
                 Dim _dev As GEMCReader = New IncomerGEMCreader("_modbus_reader", CType(node, DistributionBoard).GEMCReader.LabelOnSchematics)
                 If _dev._label_one IsNot Nothing Then

@@ -58,7 +58,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
 
     End Function
 
-    Public Property VisibilityStatus As Integer
+    Public Property VisibilityStatus As Integer Implements CircuitOM.VisibilityStatus
         Get
             Return _source.VisibilityStatus
         End Get
@@ -78,7 +78,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
     Public WithEvents ManagedSwitchboards As BasicContainer(Of CircuitOM)
     Public WithEvents AllSwitchboards As BasicContainer(Of CircuitOM)
 
-    Public Property _hidden_for_presentation_mode As Boolean
+    Public Property _hidden_for_presentation_mode As Boolean Implements CircuitOM._hidden_for_presentation_mode
         Get
             Return __hidden_for_presentation_mode
         End Get

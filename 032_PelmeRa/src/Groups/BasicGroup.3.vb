@@ -182,7 +182,7 @@ Namespace Groups
                         ai = wc.Item(_index - i)
 
                         If ai Is Nothing Then
-                            _sb = _all_containr(_index - i)
+                            _sb = _all_containr.Item(_index - i)
 
                             If _sb Is Nothing Then
                                 Continue For

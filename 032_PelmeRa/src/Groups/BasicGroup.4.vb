@@ -25,7 +25,7 @@ Namespace Groups
             Dim _kind As UInt32
             If TypeOf parent.ExtendedTag Is SingleSourceOM Then
             Else
-                _kind = parent.kind()
+                _kind = CType(parent, ElectricalOMCommon.element).kind()
             End If
             Dim res As UInt32
             Dim alternating As Boolean
@@ -34,7 +34,7 @@ Namespace Groups
             ' Each single-phase node before this one takes one way and any other node takes three.
             ' Only nodes ahead of index are counted, so the first node is at 0.
             For i As Integer = 0 To index - 1
-                If parent.Nodes(i).type = Electrical.TypeMeasurement.SingleP Then
+                If CType(parent.Nodes(i), ElectricalOMCommon.element).type = Electrical.TypeMeasurement.SingleP Then
                     If Not alternating Then
                         index1 += 1
                     Else
@@ -66,7 +66,7 @@ Namespace Groups
                 ' ways_value 12 and four single-phase nodes before this one, nodes 0 to 2 fill
                 ' side one (index1 = 3) and node 3 goes to side two (index2 = 1), giving 1 + 18 =
                 ' 19.
-                res = index2 + parent.ways_value * kind / 2
+                res = index2 + CType(parent, ElectricalOMCommon.db).ways_value * kind / 2
             Else
                 res = index1
             End If
@@ -98,7 +98,7 @@ Namespace Groups
             If TypeOf parent.ExtendedTag Is SingleSourceOM Then
                 _kind = 0
             Else
-                _kind = parent.kind()
+                _kind = CType(parent, ElectricalOMCommon.element).kind()
             End If
 
             If _kind = 1 Or _kind = 2 Then
@@ -106,7 +106,7 @@ Namespace Groups
             End If
 
             For i As Integer = 0 To index - 1
-                If parent.Nodes(i).type = Electrical.TypeMeasurement.SingleP Then
+                If CType(parent.Nodes(i), ElectricalOMCommon.element).type = Electrical.TypeMeasurement.SingleP Then
                     If Not alternating Then
                         index1 += 1
                     Else
@@ -133,7 +133,7 @@ Namespace Groups
             If alternating Then
                 ' The "/" operator divides in floating point. The result is rounded when it
                 ' converts to UInt32, and halves round to even.
-                res = index2 + parent.ways_value * kind / 2
+                res = index2 + CType(parent, ElectricalOMCommon.db).ways_value * kind / 2
             Else
                 res = index1
             End If

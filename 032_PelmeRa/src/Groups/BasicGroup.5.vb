@@ -138,7 +138,7 @@ Namespace Groups
             _preparing_for_presentation_mode = True
             Dim _root_container As RootContainer = _obtain_root_container()
             If Not _root_container._has_presentation_mode(Me) Then
-                _root_container._add_presentation_mode(Me, CType(Functions._get_copy(Me), CircuitOM))
+                _root_container._add_presentation_mode(Me, CType(Elements.Functions._get_copy(Me), CircuitOM))
             End If
             For Each _posinfo As PositionInformation In _position_information()
                 If _posinfo._circuit IsNot Nothing Then
@@ -364,7 +364,7 @@ Namespace Groups
             ' field. For example, "a#@@#b#@@#c#@@#12" gives " (Page: 12)" in English. With fewer
             ' than four fields, or no entry for the layer, this returns an empty string.
             If _root_container IsNot Nothing AndAlso _root_container._layers_labels_dictionary.ContainsKey(Layer) Then
-                Dim _labels As String() = _root_container._layers_labels_dictionary(Layer).Split("#@@#", StringSplitOptions.None)
+                Dim _labels As String() = _root_container._layers_labels_dictionary(Layer).Split({"#@@#"}, StringSplitOptions.None)
                 If _labels.Length >= 4 Then
                     ' Any language other than "_en" gets the Greek label.
                     If ElectricalOMCommon.Electrical2OMeditionFunctions.lang = "_en" Then
@@ -400,7 +400,7 @@ Namespace Groups
             End Set
         End Property
 
-        Public Property NeedsLayerReset As Boolean
+        Public Property NeedsLayerReset As Boolean Implements Primitives.GroupOM.NeedsLayerReset
             Get
                 Return _layer_reset
             End Get

@@ -29,7 +29,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
 #End Region
 #Region " Properties "
 #Region " Final Circuits Overrides "
-    Public Property NoRegrow As Boolean
+    Public Property NoRegrow As Boolean Implements CircuitOM.NoRegrow
         ''' <summary>
         ''' See the base class for more information
         ''' </summary>
@@ -65,7 +65,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
             If Not Me.Source.NoLayoutDependentsForce Then Me.Source.NoLayoutDependents = value
         End Set
     End Property
-    Public Property NoLayoutDependentsForce As Boolean
+    Public Property NoLayoutDependentsForce As Boolean Implements CircuitOM.NoLayoutDependentsForce
         ''' <summary>
         ''' See the base class for more information
         ''' </summary>
@@ -341,7 +341,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     Retrieves or sets the hidden green box representing this group
     ''' </summary>
     ''' <remarks></remarks>
-    Public Property _groupbox() As Box
+    Public Property _groupbox() As Box Implements GroupOM._groupbox
         Get
             Return Me.Bounds
         End Get
@@ -353,7 +353,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     Retrieves or sets the hidden green box representing this group w/o Incomer
     ''' </summary>
     ''' <remarks></remarks>
-    Public Property _groupbox_no_incomer() As Box
+    Public Property _groupbox_no_incomer() As Box Implements GroupOM._groupbox_no_incomer
         Get
             Return Me._b_no_incomer
         End Get
@@ -365,7 +365,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     Retrieves or sets the hidden green box representing this group for conductors
     ''' </summary>
     ''' <remarks>Used to draw conductors between groups</remarks>
-    Public Property _groupbox_for_conductors() As Box
+    Public Property _groupbox_for_conductors() As Box Implements GroupOM._groupbox_for_conductors
         Get
             Return Me._b_for_conductors
         End Get
@@ -603,7 +603,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     '''     See the base property for more information
     ''' </summary>
     ''' <remarks></remarks>
-    Public Overridable Property BoundingBoxForConductors As Box
+    Public Overridable Property BoundingBoxForConductors As Box Implements CircuitOM.BoundingBoxForConductors
         Get
             Return New Box(Me._b_for_conductors)
         End Get
@@ -786,7 +786,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
     Protected Sub _setcoord_no_order(ByVal idx As UInteger, ByVal who As BaseOM)
         Dim _new As IntRef() = _extended_coord(Me.coord, idx)
         If Not _new Is Nothing Then
-            who.coord_no_order = _new
+            CType(who, CircuitOM).coord_no_order = _new
         End If
     End Sub
     Protected Function _extended_coord(ByVal _coord() As IntRef, ByVal idx As UInteger) As IntRef()

@@ -18,7 +18,7 @@ Namespace Groups
 
 
         Protected Overridable Sub _store_figure_for_undo()
-            _create_undo_action_from_copy(Functions._get_copy(Me))
+            _create_undo_action_from_copy(Elements.Functions._get_copy(Me))
         End Sub
 
         Protected Overridable Sub _store_graphic_for_undo()
@@ -119,18 +119,18 @@ Namespace Groups
 
         Public Overridable Sub _add_conductor_replace_undo_action(conductor As ConductorOM) Implements Primitives.CircuitOM._add_conductor_replace_undo_action
             If _undo_active AndAlso _begin_undo() Then
-                Functions._add_conductor_replace_internal(Me, _undo_history, conductor)
+                Elements.Functions._add_conductor_replace_internal(Me, _undo_history, conductor)
             End If
         End Sub
 
         Public Overridable Sub _add_conductor_ecs_undo_action(conductor As ConductorOM) Implements Primitives.CircuitOM._add_conductor_ecs_undo_action
             If _undo_active AndAlso _begin_undo() Then
-                Functions._add_conductor_ecs_internal(Me, _undo_history, conductor)
+                Elements.Functions._add_conductor_ecs_internal(Me, _undo_history, conductor)
             End If
         End Sub
         Public Overridable Sub _add_conductor_layer_undo_action(conductor As ConductorOM) Implements Primitives.CircuitOM._add_conductor_layer_undo_action
             If _undo_active AndAlso _begin_undo() Then
-                Functions._add_conductor_layer_internal(Me, _undo_history, conductor)
+                Elements.Functions._add_conductor_layer_internal(Me, _undo_history, conductor)
             End If
         End Sub
         Public Sub _remove_to_supply_sbs(_index As UInt32) Implements Primitives.GroupOM._remove_to_supply_sbs
@@ -491,7 +491,7 @@ Namespace Groups
                 _original._finish_undo_redo()
             End Sub
             Protected Sub _get_copy()
-                _copy = Functions._get_copy(_original)
+                _copy = Elements.Functions._get_copy(_original)
             End Sub
             ''' <summary>
             ''' Undo and Redo both run this swap: the current state is copied before the stored

@@ -774,7 +774,7 @@ Namespace Groups
         ''' Records undo and stores the flag but skips _post_untether, so conductors and labels stay
         ''' as they are.
         ''' </summary>
-        Public Property UntetheredInternal As Boolean
+        Public Property UntetheredInternal As Boolean Implements Primitives.GroupOM.UntetheredInternal
 
             Get
                 Return _untethered

@@ -278,9 +278,9 @@ Namespace Groups
                 ' Atoms is checked first, then the managed switchboards; an index with neither
                 ' gives False.
                 If Atoms.Item(idx) IsNot Nothing Then
-                    Return Me.Atoms(idx)
+                    Return Me.Atoms.Collapsed(idx)
                 ElseIf ManagedSwitchboards.Item(idx) IsNot Nothing Then
-                    Return ManagedSwitchboards(idx)
+                    Return ManagedSwitchboards.Collapsed(idx)
                 End If
                 Return False
             End Get
@@ -455,7 +455,7 @@ Namespace Groups
         ''' <summary>
         ''' Reports _begun_dispose.
         ''' </summary>
-        Public ReadOnly Property _disposing As Boolean
+        Public ReadOnly Property _disposing As Boolean Implements GroupOM._disposing
             Get
                 _disposing = _begun_dispose ' _begun_dispose is a field
             End Get

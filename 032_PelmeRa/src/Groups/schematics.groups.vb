@@ -158,7 +158,7 @@ Namespace Groups
             End Get
         End Property
 
-        Public Overridable ReadOnly Property IsCoupled() As Boolean
+        Public Overridable ReadOnly Property IsCoupled() As Boolean Implements GroupOM.IsCoupled
 
             Get
                 Return False

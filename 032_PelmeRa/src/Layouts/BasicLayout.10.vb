@@ -150,7 +150,7 @@ Namespace Layouts
                 __transfer(CUInt(i)) = CUInt(index + i)
             Next
             _reset_downstream_group(jb_ly)
-            _downstream_change_of_index(AddressOf __transfer._value)
+            _downstream_change_of_index(Function(u As UInteger) __transfer(u))
             Dim sft = TryCast(Me, SingleSourceOM)
             If Not sft Is Nothing Then sft.switch_board = TryCast(circuit, SwitchBoardOM)
             _refresh_supply_side_for_jb(circuit)

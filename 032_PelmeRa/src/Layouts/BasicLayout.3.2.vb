@@ -465,7 +465,7 @@ Namespace Layouts
 
             If Not Me.Copying And Not Me._parent Is Nothing Then
 
-                Dim _db = Me._source.TreeNode
+                Dim _db = CType(Me._source.TreeNode, ElectricalOMCommon.db)
 
                 ' Conversion happens only while an extension action is in progress. Copying, or
                 ' having no parent, skips it.

@@ -222,7 +222,7 @@ Namespace Layouts
                 ' index.
                 _t = _list.ActualStore(i)
                 If _t Is Nothing Then Continue For
-                _placed_on_grid = CBool(_list(i))
+                _placed_on_grid = Not CBool(_list.Collapsed(i))
                 ' Both flags are read from the source before the circuit is removed from it.
                 _fcr = CBool(CType(from_circuit, CircuitOM)._obtain_root_container()._contains_key(_t))
                 from_circuit._RemoveNoLayout(_t, False)

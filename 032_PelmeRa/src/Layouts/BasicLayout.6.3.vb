@@ -126,10 +126,10 @@ Namespace Layouts
                 ' only turns the group's figures and returns. The Finally block still clears the
                 ' flag.
                 If TypeOf Me IsNot SwitchBoardOM And TypeOf Me.Group Is SingleSourceOM And _upstream Then
-                    Me.Group.ReorientateFigures(_matrix)
+                    Me.Group.ReorientateFigures(_matrix, False)
                     Return
                 End If
-                Me.ReorientateFigures(_matrix)
+                Me.ReorientateFigures(_matrix, False)
                 If _reapply_receiver Then
                     Me.ReapplyReceiver()
                     Me._recreate_db_labels()
@@ -155,7 +155,7 @@ Namespace Layouts
 
         Public Overridable Overloads Sub Reorientate(modification_kind As LayoutModificationKind, Optional _upstream As Boolean = True, Optional _layout As Boolean = True, Optional _reapply_receiver As Boolean = True) Implements Primitives.LayoutOM.Reorientate
             ' The receiver is always reapplied on this path, whatever _reapply_receiver holds.
-            Me.Reorientate(Me.Orientation._matrix_from_modification_kind(modification_kind), _upstream, _layout, True)
+            Me.Reorientate(Algo._matrix_from_modification_kind(Me.Orientation, modification_kind), _upstream, _layout, True)
         End Sub
 #End Region
 

@@ -194,7 +194,7 @@ End Class
         ' array, it is only added to the group.
         If Not (_pages Is Nothing) Then
             If _pages.Count > 0 Then
-                _pages(_pages.Length - 1).Add(who)
+                _pages(_pages.Count - 1).Add(who)
             End If
         End If
         MyBase._Add(who)
@@ -288,7 +288,7 @@ End Class
         ' pages before it, so page k lands after pages 0 to k-1.
         _outer_box.AddBox(Me.Source.BoundingBox)
 
-        For k As Int32 = 0 To _pages.Length - 1
+        For k As Int32 = 0 To _pages.Count - 1
             Dim tmp_list As New Groups.Container(Of Primitives.CircuitOM)
             tmp_list.Add(_pages(k))
             Me._playout_distribution_circuits_auto_mode(tmp_list, DirectCast(Me.Source, Primitives.LayoutOM),

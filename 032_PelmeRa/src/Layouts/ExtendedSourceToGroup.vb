@@ -322,7 +322,7 @@ Namespace Layouts
         ''' board is built, so the single _RunLayout at the end sees it complete.
         ''' </summary>
         Protected Sub _add_extension_board_node(_db As ElectricalOMCommon.db)
-            Dim _root_container As ContainerType = Me._obtain_root_container
+            Dim _root_container As RootContainer = Me._obtain_root_container
             Dim _new_extension_board As LayoutOM
             Dim _old_layout1 As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
@@ -367,7 +367,7 @@ Namespace Layouts
         ''' symbol name, and Modules is the element's type alone.
         ''' </summary>
         Protected Sub _add_floading_circuit_node(_db As ElectricalOMCommon.element)
-            Dim _root_container As ContainerType = Me._obtain_root_container
+            Dim _root_container As RootContainer = Me._obtain_root_container
             Dim _old_layout1 As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
             Dim _old_layout3 As Guid = Me.DisableLayoutHandlerAfter
@@ -395,7 +395,7 @@ Namespace Layouts
         End Sub
 
         Protected Sub _add_motor_starter_node(_db As ElectricalOMCommon.db)
-            Dim _root_container As ContainerType = Me._obtain_root_container
+            Dim _root_container As RootContainer = Me._obtain_root_container
             Dim _new_motor_starter As LayoutOM
             Dim _old_layout1 As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
@@ -427,7 +427,7 @@ Namespace Layouts
         ''' the board is a DC transformer and, if so, a DC-to-DC rectifier.
         ''' </summary>
         Protected Sub _add_transformer_node(_db As ElectricalOMCommon.db)
-            Dim _root_container As ContainerType = Me._obtain_root_container
+            Dim _root_container As RootContainer = Me._obtain_root_container
             Dim _old_layout1 As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
             Dim _old_layout3 As Guid = Me.DisableLayoutHandlerAfter
@@ -460,7 +460,7 @@ Namespace Layouts
         ''' installed.
         ''' </summary>
         Protected Sub _add_junctionbox_node(_db As ElectricalOMCommon.db)
-            Dim _root_container As ContainerType = Me._obtain_root_container
+            Dim _root_container As RootContainer = Me._obtain_root_container
             Dim _old_layout1 As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
             Dim _old_layout3 As Guid = Me.DisableLayoutHandlerAfter
@@ -491,7 +491,7 @@ Namespace Layouts
         ''' UPS units are installed through the junction-box path with the kind "UPS".
         ''' </summary>
         Protected Sub _add_UPS_node(_db As ElectricalOMCommon.db)
-            Dim _root_container As ContainerType = Me._obtain_root_container
+            Dim _root_container As RootContainer = Me._obtain_root_container
             Dim _old_layout1 As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
             Dim _old_layout3 As Guid = Me.DisableLayoutHandlerAfter

@@ -600,7 +600,7 @@ Namespace Layouts
 
         Public Overrides ReadOnly Property Collapsed(ByVal idx As Integer) As Boolean
             Get
-                Return CBool(Atoms(idx))
+                Return CBool(Atoms.Collapsed(idx))
 
             End Get
 

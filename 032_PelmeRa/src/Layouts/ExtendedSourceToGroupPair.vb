@@ -19,7 +19,7 @@ Namespace Layouts
         Inherits ExtendedSourceToGroup(Of SourceType, ContainerType)
         Implements BusBarOM
         ' State used across this class's files and declared in none of them.
-        Protected _old_half_length As UInteger
+        Protected _old_half_length As UInteger?
 
 
         ''' <summary>

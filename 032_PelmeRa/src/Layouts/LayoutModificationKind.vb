@@ -7,6 +7,7 @@ Public Enum LayoutModificationKind
     Left
     Right
     Mirror
+    TopBottom = 3
     Identity = 4
 End Enum
 End Namespace

@@ -1502,8 +1502,8 @@ Namespace Layouts
             Dim _term As gPoint
 
             Dim _cumT As Algo.Cumulative = Algo._cumulative(T1)
-            _orig = T1._orig(_level_serving_layout_box)
-            _term = T1._term(_level_receiving_layout_box)
+            _orig = T1.OriginPoint(_level_serving_layout_box)
+            _term = T1.TerminalPoint(_level_receiving_layout_box)
             _orig_left_center = _level_serving_layout_box.MidPoint
             _term_left_center = _level_receiving_layout_box.MidPoint
             'Then displacement in both directions is computed
@@ -1832,7 +1832,7 @@ Namespace Layouts
             ' Indices map one to one. _feeder_clone comes from a new rail built by
             ' clone_no_children.
             _feeder = Internal
-            _feeder_clone = clone_no_children.Internal
+            _feeder_clone = CType(clone_no_children, BaseOM).Internal
             _atoms = [List]
             _managed_switchboards = ListSwitchboards
             _all_switchboards = ListAllSwitchboards

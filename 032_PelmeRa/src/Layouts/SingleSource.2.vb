@@ -130,7 +130,7 @@ Namespace Layouts
             Me._transfer_devices_from_node(_circuit)
             If _circuit.Devices IsNot Nothing Then
                 ' Only the first device list of the circuit is transferred.
-                Dim _devices As LinkedList(Of VDFTypes.BaseShape) = _circuit.Devices.Item(0)
+                Dim _devices As LinkedList(Of VDFTypes.BaseShape) = _circuit.Devices(0)
                 Me._initialize_devices_internal(_devices, _in_index, 0, _side)
             End If
             If _circuit.ExternalDevices IsNot Nothing Then

@@ -92,7 +92,7 @@ Partial Public Class SourceToGroup(Of SourceType As {Class, Primitives.FeederOM,
     ''' <summary>
     ''' Connections are not reset while copying, or while a switchboard is changing supply.
     ''' </summary>
-    Public Overridable Sub ResetConnectionsHandler(ByVal u As UInt32, ByVal obj As Primitives.CircuitOM)
+    Public Overrides Sub ResetConnectionsHandler(ByVal u As UInt32, ByVal obj As Primitives.CircuitOM)
         If Copying Then Exit Sub
         Dim SWB As Primitives.SwitchBoardOM
         SWB = TryCast(obj, Primitives.SwitchBoardOM)

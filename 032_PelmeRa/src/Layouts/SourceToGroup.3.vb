@@ -48,7 +48,7 @@ Namespace Layouts
                     Me._AddCopy(circuit, i)
                     ' An entry flagged as collapsed in cp is collapsed here without triggering a
                     ' layout during the copy.
-                    If cp.List.Item(i) Then
+                    If cp.List.Collapsed(i) Then
                         Me._CollapseNoLayout(i)
                     End If
                 End If

@@ -260,14 +260,14 @@ OUT:
         Public Overrides Sub _install_protective_device_gemcreader(node As ElectricalOMCommon.element, index As Integer, Optional lindex As Object = Nothing, Optional ByVal _label_properties As VDFTypes.LabelProperties = Nothing)
             Me._install_protective_device_gemcreader(node, index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
-        Protected Overridable Sub _remove_protective_device_cpd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
+        Protected Overridable Overloads Sub _remove_protective_device_cpd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
             Me._remove_protective_device_cpd(index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
 
-        Protected Overridable Sub _remove_protective_device_rcd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
+        Protected Overridable Overloads Sub _remove_protective_device_rcd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
             Me._remove_protective_device_rcd(index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
-        Protected Overridable Sub _remove_protective_device_gemcreader(index As Integer, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
+        Protected Overridable Overloads Sub _remove_protective_device_gemcreader(index As Integer, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
             Me._remove_protective_device_gemcreader(index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
 #End Region

@@ -51,7 +51,7 @@ Namespace Layouts
         ''' Same walk as the supply version, but it collects the reached switchboards themselves,
         ''' keeping only DistributionBoard nodes.
         ''' </summary>
-        Public Function getAllSwitchboardsFromCouplersForParallelSelection() As List(Of DistributionBoard)
+        Public Function getAllSwitchboardsFromCouplersForParallelSelection() As List(Of DistributionBoard) Implements SwitchBoardOM.getAllSwitchboardsFromCouplersForParallelSelection
             Dim lst_devices As New List(Of SwitchBoardOM)
             _optain_all_coupled_switchboards(lst_devices, False, True, False)
             Dim lstProcessedSBs As New List(Of CircuitOM)

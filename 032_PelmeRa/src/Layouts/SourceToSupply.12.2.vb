@@ -37,7 +37,7 @@ Namespace Layouts
                     If TypeOf _circuit Is GroupOM Then
                     Else
                         Dim circuit As CircuitOM = _circuit
-                        If Not circuit._circuit_not_shown(circuit.Group.CompactedMode) Then
+                        If Not PelmeRa.Elements.Functions._circuit_not_shown(circuit, circuit.Group.CompactedMode) Then
                             non_group_part.AddBox(_circuit.BoundingBox)
                         End If
                     End If

@@ -208,7 +208,7 @@ Namespace Layouts
             If SwitchboardPrevious IsNot Nothing Then
                 If SwitchboardPrevious.TreeNode IsNot Nothing Then
                     Dim sb = CType(SwitchboardPrevious.TreeNode.Tag, SwitchBoardOM)
-                    For Each supply As SingleSourceOM In sb._supplies
+                    For Each supply As SingleSourceOM In sb.Supplies
                         If supply IsNot Nothing Then
                             supply.Source.Document = doc
                         End If
@@ -220,7 +220,7 @@ Namespace Layouts
             If SwitchboardNext IsNot Nothing Then
                 If SwitchboardNext.TreeNode IsNot Nothing Then
                     Dim sb = CType(SwitchboardNext.TreeNode.Tag, SwitchBoardOM)
-                    For Each supply As SingleSourceOM In sb._supplies
+                    For Each supply As SingleSourceOM In sb.Supplies
                         If supply IsNot Nothing Then
                             supply.Source.Document = doc
                         End If

@@ -74,7 +74,7 @@ Namespace Layouts
                 If Not Internal._find_switch_any(k) Then
                     ' A slot with no switch at all gets a closed switch in the MultiPowerSource
                     ' pen color.
-                    CType(Me, ExposedOM).Internal._replace_existing_switch(k, New ClosedSwitch(CType(CType(Me, ExposedOM).Internal, MultiPowerSource).PenColor))
+                    CType(Me, BaseOM).Internal._replace_existing_switch(k, New ClosedSwitch(CType(CType(Me, BaseOM).Internal, MultiPowerSource).PenColor))
                     Dim _save_undo_status As Boolean = Me._undo_active
                     ' Regrow runs with undo recording off. The saved state is put back right
                     ' after.

@@ -21,7 +21,7 @@ Namespace Layouts
         Private _changing_supply As Boolean
         Private _closed As Ptr(Of Boolean)
         Private _complete_copy As Object
-        Private _disable_supplies_lock As Guid
+        Private _disable_supplies_lock As Object
         Private _drawing_conductor As Boolean
         Private _former_active_switchboard As Ptr(Of SwitchBoardOM)
         Private _former_index_from_supply As Integer
@@ -232,7 +232,7 @@ NEXT_ELEMENT:
         ''' which has no previous but does have a next. From there it only goes right. Each hop adds
         ''' the neighbour's ActiveSwitchboard, not the neighbour itself.
         ''' </summary>
-        Public Sub _optain_all_coupled_switchboards(ByRef list As List(Of PelmeRa.Primitives.SwitchBoardOM), ByRef reached_left As Boolean, stop_at_opened_coupler As Boolean, Optional allow_first_opened As Boolean = False) Implements SwitchBoardOM._optain_all_coupled_switchboards
+        Public Sub _optain_all_coupled_switchboards(ByRef list As List(Of PelmeRa.Primitives.SwitchBoardOM), ByRef reached_left As Boolean, Optional stop_at_opened_coupler As Boolean = False, Optional allow_first_opened As Boolean = False) Implements SwitchBoardOM._optain_all_coupled_switchboards
             ' With allow_first_opened, only this first hop may cross an open coupler. The
             ' recursive calls get the caller's original stop flag back.
             Dim _old_syop = stop_at_opened_coupler

@@ -262,7 +262,7 @@ Namespace Layouts
                         ' The end of the tie that belongs to mb decides which side counts as this
                         ' one, and OtherEnd gives the board across the tie.
                         Dim other_end As CircuitOM = tie.OtherEnd(If(mb.Switchboards.Contains(tie.EndA), tie.EndA, tie.EndB))
-                        Dim other_board As SwitchBoardOM = other_end.ActiveSwitchboard
+                        Dim other_board As SwitchBoardOM = CType(other_end, SwitchBoardOM).ActiveSwitchboard
                         If Not other_board Is Nothing AndAlso Not temp_list.Contains(other_board) Then
                             Dim coupled_boards As New List(Of SwitchBoardOM)
                             temp_list.Add(other_board)

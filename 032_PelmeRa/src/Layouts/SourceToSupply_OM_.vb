@@ -16,12 +16,12 @@ Namespace Layouts
             _check_undo()
             ' In a grip selection, element 1 is the combined way index and element 2 the position
             ' within the way; element 0 is not read here.
-            Me._InstallDevice(device.Clone, _grip_selection(1))
+            Me._InstallDevice(CType(device.Clone, VDFTypes.Device), CInt(_grip_selection(1)))
         End Sub
 
         Public Overridable Overloads Sub InstallExternalDevice(ByVal device As VDFTypes.Device, ByVal _grip_selection() As Object)
             _check_undo()
-            Me._InstallExternalDevice(device.Clone, _grip_selection(1))
+            Me._InstallExternalDevice(CType(device.Clone, VDFTypes.Device), CInt(_grip_selection(1)))
         End Sub
 
         ''' <summary>

@@ -117,7 +117,7 @@ Namespace Layouts
             elem.ApplyCalcsFlag = affectMechApplied
             ga._general_label(elem.getDescriptionForSchematic(False, False))
 
-            If disb_install IsNot Nothing Then
+            If disb_install <> Nothing Then
                 pc.EnableInstallDevices(disb_install)
             End If
 

@@ -143,7 +143,6 @@ Namespace Layouts
       Me.Internal._draw_ways()
     End Sub
 
-    Protected _for_reset As List(Of UInteger)
     ''' <summary>
     ''' A list that is Nothing means no index was requested for reset.
     ''' </summary>
@@ -198,7 +197,7 @@ Namespace Layouts
     Protected Overridable Sub _standard_regrow_post_op_two()
       ' Conductors are redrawn only when positions are unlocked or the override flag is set.
       ' Labels and the layout run are refreshed in every case.
-      If Not (Me.Algo._possition_locked) OrElse Me._force_non_possition_locked Then
+      If Not (Algo._possition_locked) OrElse Me._force_non_possition_locked Then
         Me._redraw_conductors_manual_mode()
         Me._redraw_conductors_for_unmanaged_dbs()
       End If

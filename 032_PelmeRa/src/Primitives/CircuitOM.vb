@@ -224,5 +224,10 @@ Public Interface CircuitOM
     Property TGroup As List(Of CircuitOM)
     Sub _number_and_phase(ByRef _num As Integer, ByRef _single_ph As Boolean)
     Property TreeNode As ElectricalOMCommon.Tree.TreeNode
+    Property BoundingBoxForConductors As MiviTro.Geometry.Box
+    Property VisibilityStatus As Integer
+    Property _hidden_for_presentation_mode As Boolean
+    Property NoLayoutDependentsForce As Boolean
+    Property NoRegrow As Boolean
 End Interface
 End Namespace

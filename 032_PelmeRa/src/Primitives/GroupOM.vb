@@ -24,6 +24,13 @@ Public Interface GroupOM
     ''' </summary>
     Sub _number_and_phase(ByRef _num As Integer, ByRef _single_ph As Boolean)
     Sub _preconnection()
+    Property _groupbox As Box
+    Property _groupbox_no_incomer As Box
+    Property _groupbox_for_conductors As Box
+    ReadOnly Property IsCoupled As Boolean
+    Property NeedsLayerReset As Boolean
+    Property UntetheredInternal As Boolean
+    ReadOnly Property _disposing As Boolean
     Sub _remove_as_supply_to_downstream_switchboards()
     Function _indexes_available(_three_phase As Boolean) As Groups.WayInformation()
     Sub _show_disconnected_label()

@@ -496,7 +496,6 @@ Namespace Primitives
       Sub _reset_conductor_padding_with_reorientation_alt()
       Sub _reset_conductor_padding_with_reorientation_internal(ByVal _supply As Primitives.LayoutOM, ByVal _index As UInt32)
       Function _way_of_circuit_in_switchboard(ByVal circuit As CircuitOM, ByVal phase_type As Integer, Optional db_style As Boolean = False) As Integer
-      Property BoundingBoxForConductors As Box
       Property BoundingBoxNoIncomer As Box
       ReadOnly Property Collapsed(ByVal idx As Integer) As Boolean
       Property CoupledNoSource As Boolean

@@ -654,7 +654,7 @@ Namespace Primitives
         ''' Both list and reached_left are ByRef, so they are results for the caller.
         ''' allow_first_opened is False when omitted.
         ''' </summary>
-        Sub _optain_all_coupled_switchboards(ByRef list As List(Of SwitchBoardOM), ByRef reached_left As Boolean, stop_at_open_coupler As Boolean, Optional allow_first_opened As Boolean = False)
+        Sub _optain_all_coupled_switchboards(ByRef list As List(Of SwitchBoardOM), ByRef reached_left As Boolean, Optional stop_at_open_coupler As Boolean = False, Optional allow_first_opened As Boolean = False)
 
         Sub ClearAutoSpareNodes()
 
@@ -676,6 +676,7 @@ Namespace Primitives
         Function getClosedDBs() As List(Of DistributionBoard)
 
         Function getClosedDBsFromSameOrigin() As List(Of DistributionBoard)
+        Function getAllSwitchboardsFromCouplersForParallelSelection() As List(Of DistributionBoard)
 
         ''' <summary>
         ''' _tot_pfc is optional but ByRef. When it is omitted, anything the implementation writes

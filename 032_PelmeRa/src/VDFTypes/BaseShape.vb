@@ -214,9 +214,9 @@ Namespace VDFTypes
             RaiseEvent NeedsBoundingBox(Me)
         End Sub
 
-        Protected Sub _needs_bounding_box_handler(shape As BaseShape)
+        Protected Sub _needs_bounding_box_handler(Optional shape As BaseShape = Nothing)
             _update()
-            _raise_needs_bounding_box()
+            RaiseEvent NeedsBoundingBox(Me)
         End Sub
 
         Public Overridable Sub _raise_needs_preparation()

@@ -379,7 +379,7 @@ Public Class BusBarTrunkingSection
 
         ' Only slot 0 is filled; slot 1 stays Nothing.
         Dim _args = CType(Array.CreateInstance(GetType(Object), 2), Object())
-        _args(0) = If(_side_b, GripSelection.ExtraSectionTapB, GripSelection.ExtraSectionTapA)
+        _args(0) = If(_side_b, GripSelection.SectionTapB, GripSelection.SectionTapA)
         _RaiseClicked(_click, _args, shape)
     End Sub
     Protected Sub _ExtraTapHovered(shape as BaseShape)
@@ -389,7 +389,7 @@ Public Class BusBarTrunkingSection
             _clicked_tap_pair = _extra_tap_pair_of(shape, _side_b)
 
             Dim _args = CType(Array.CreateInstance(GetType(Object), 2), Object())
-            _args(0) = If(_side_b, GripSelection.ExtraSectionTapB, GripSelection.ExtraSectionTapA)
+            _args(0) = If(_side_b, GripSelection.SectionTapB, GripSelection.SectionTapA)
             _RaiseHovered(_args)
         Catch _exec As Exception
         End Try

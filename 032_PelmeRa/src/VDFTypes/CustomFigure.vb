@@ -328,7 +328,7 @@ Namespace VDFTypes
                     Dim _pen_linetype = _item.LineType
                     Dim _pen_linewidth = _item.LineWeight
                     _item.setDocumentDefaults()
-                    _item.Layer = _layer
+                    _item.Layer = Layer
                     _group.Add(_item)
                     _item.PenColor = _pen_color
                     _item.LineType = _pen_linetype

@@ -196,11 +196,11 @@ Public Class FrameFigure
 
     Public Overrides Sub FillShapeEntities(ByRef entities As vdEntities)
         ' The frame is drawn only while its layer is the active layer. Otherwise nothing is added.
-        If _layer Is _insert.Document.ActiveLayer Then
+        If Layer Is _insert.Document.ActiveLayer Then
             _insert.SetUnRegisterDocument(Document)
             _insert.setDocumentDefaults()
 
-            _insert.Layer = _layer
+            _insert.Layer = Layer
             entities.Add(_insert)
         End If
     End Sub

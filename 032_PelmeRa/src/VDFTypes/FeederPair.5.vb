@@ -492,10 +492,10 @@ Partial Public Class FeederPair
                 ' The suppression covers only _devices_b._collapse and is cleared straight after
                 ' it.
                 _devices_b._suppress_event = True
-                _devices_b._collapse(idx)
+                _devices_b._collapse(idx, Nothing)
                 _devices_b._suppress_event = False
 
-                _conductor_extensions_b._collapse(idx)
+                _conductor_extensions_b._collapse(idx, Nothing)
 
                 _reset_connections_suppress_event(idx, side)
 

@@ -743,7 +743,7 @@ Namespace VDFTypes
     Protected Overridable Sub _label_justify(_label As vdMText)
 
         ' Bottom justification anchors the text at its baseline side.
-        _label.VerJustify = VdConstVerJust.VdTextVerBottomJust
+        _label.VerJustify = VdConstVerJust.VdTextVerBottom
 
     End Sub
 

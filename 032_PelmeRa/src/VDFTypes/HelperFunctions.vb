@@ -6,13 +6,13 @@ Module HelperFunctions
     ''' </summary>
     Public Sub _disable_raise_needs_preparations_conditionally(_device As Device, _label_properties As LabelProperties)
         If _label_properties IsNot Nothing Then
-            _device.DisableRaiseNeedsPreparation = True
+            _device._disable_raise_needs_preparations = True
         End If
     End Sub
 
 
     Public Sub _enable_raise_needs_preparations(_device As Device)
-        _device.DisableRaiseNeedsPreparation = False
+        _device._disable_raise_needs_preparations = False
     End Sub
 
 End Module

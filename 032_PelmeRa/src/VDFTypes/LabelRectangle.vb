@@ -408,7 +408,7 @@ Namespace VDFTypes
                         ' With three or more dot-separated parts, the second part is the way
                         ' number; otherwise it is the first. Examples: "A.12.L1" and "12.L1" both
                         ' give "12".
-                        Dim ALT() = _label_one.TextString.Split(".", StringSplitOptions.None)
+                        Dim ALT() = _label_one.TextString.Split({"."}, StringSplitOptions.None)
                         If ALT.Length >= 3 Then
                             _x = ALT(1)
                         Else
@@ -437,7 +437,7 @@ Namespace VDFTypes
                             _label_one_reduced._t = way_pref & NextWay
                         Else
                             Dim _x As String = ""
-                            Dim ALT() = _label_one_reduced._t.Split(".", StringSplitOptions.None)
+                            Dim ALT() = _label_one_reduced._t.Split({"."}, StringSplitOptions.None)
                             If ALT.Length >= 3 Then
                                 _x = ALT(1)
                             Else

@@ -850,8 +850,8 @@ Namespace VDFTypes
                                 ' three-phase.
                                 If _db.Nodes.Count > _index_TEMP _
                                     AndAlso _db.Nodes.Item(_index_TEMP).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare _
-                                    AndAlso CType(_db.Nodes.Item(_index_TEMP), spare).OccupiedBySwitchboard _
-                                    AndAlso CType(CType(_db.Nodes.Item(_index_TEMP), spare).Switchboard, SwitchBoardOM).Phase = ElectricalOMCommon.Elements.Phase._3Phase Then
+                                    AndAlso CType(_db.Nodes.Item(_index_TEMP), ElectricalOMCommon.spare).OccupiedBySwitchboard _
+                                    AndAlso CType(CType(_db.Nodes.Item(_index_TEMP), ElectricalOMCommon.spare).Switchboard, SwitchBoardOM).Phase = ElectricalOMCommon.Elements.Phase._3Phase Then
 
                                     Dim _allow_multiplier As Boolean = True
 

@@ -530,7 +530,7 @@ Namespace VDFTypes
                             If _h IsNot Nothing AndAlso _h._layers_labels_dictionary.ContainsKey(_s.Layer) Then
                                 ' The fourth field of the layer's stored label holds the page;
                                 ' labels with fewer fields get no reference.
-                                Dim _spl = _h._layers_labels_dictionary(_s.Layer).Split("#@@#", StringSplitOptions.None)
+                                Dim _spl = _h._layers_labels_dictionary(_s.Layer).Split({"#@@#"}, StringSplitOptions.None)
                                 If _spl.Length >= 4 Then
                                     If Electrical2OMeditionFunctions.lang = "_en" Then
                                         _org = "From page: " & _spl(3)

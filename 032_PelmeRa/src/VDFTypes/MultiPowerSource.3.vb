@@ -28,7 +28,7 @@ Namespace VDFTypes
             If Not _supply.Layer Is _group.Layer AndAlso container._layers_labels_dictionary.ContainsKey(_supply.Layer) Then
                 ' The fourth "#@@#"-separated field is preferred, and the first field is used when
                 ' the fourth is missing or blank.
-                Dim parts As String() = container._layers_labels_dictionary(_supply.Layer).Split("#@@#", StringSplitOptions.None)
+                Dim parts As String() = container._layers_labels_dictionary(_supply.Layer).Split({"#@@#"}, StringSplitOptions.None)
                 If parts.Length >= 4 Then
                     pageNum = parts(3)
                 End If

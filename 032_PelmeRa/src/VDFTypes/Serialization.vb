@@ -81,6 +81,11 @@ Namespace VDFTypes
             Return sb
         End Function
 
+        ''' <summary>Appends the box, written as _vdbox_to_stringbuilder(b) writes it, to sb.</summary>
+        Public Sub _vdbox_to_stringbuilder(sb As Text.StringBuilder, b As Box)
+            sb.Append(_vdbox_to_stringbuilder(b))
+        End Sub
+
         Public Function _serialize_box(b As Box) As String
             Return _vdbox_to_stringbuilder(b).ToString()
         End Function

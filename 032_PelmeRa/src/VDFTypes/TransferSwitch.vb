@@ -147,7 +147,7 @@ Namespace VDFTypes
         Protected Function _mid(ByVal _list As Groups.ExtendedList, ByVal _index As UInteger, ByVal _step As UInteger)
             Dim _res As New gPoint
             For i As UInteger = _index To _index + _step - 1
-                _res += Layouts.Algo._bottom._mid(_list(i).BoundingBox)
+                _res += Layouts.Algo._bottom.MidPoint(_list(i).BoundingBox)
             Next
             _res /= _step
             Return _res
@@ -204,7 +204,7 @@ Namespace VDFTypes
                 _distribution_circle = New TransferSwitchCircle
                 ' The center sits 0.1 above the bottom of the bounding box, so with radius 0.1 the
                 ' circle's lowest point touches that edge.
-                _distribution_circle.Origin = Algo._bottom._mid(_bounding_box) + New gPoint(0, 0.1)
+                _distribution_circle.Origin = Algo._bottom.MidPoint(_bounding_box) + New gPoint(0, 0.1)
                 For i = 0 To _ways.Count - 1 Step _step
                     Dim _circle = New TransferSwitchCircle
                     _circle.Origin = _mid(_ways, i, _step)
