@@ -115,7 +115,7 @@ Partial Public Class RootContainer
                             If _active_layer.XProperties.Item("Layer_GUID") IsNot Nothing Then
                                 _layer_guid = _active_layer.XProperties.Item("Layer_GUID")
                             End If
-                            SetProjectInfoToFrameBlock(_schematics_control._main, ElectricalOMCommon.DrawingCommands.ModuleParentEnum.schematics_single_page, _
+                            SetProjectInfoToFrameBlock(_schematics_control._main, ElectricalOMCommon.DrawingCommands.ModuleParentEnum.Schematic, _
                                                        pako._frame_figure.Block, details, doc, sheet, _layer_guid)
                             _ins_frame.InsertionPoint = _gpoint
                             _ins_frame.Update()

@@ -36,7 +36,7 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
             ' already closer than 6 before anything grew is not pushed.
             _adjustment = Math.Min(Math.Max(0.0, 6.0 - _separation), _grow)
             _cause = "boards " & Math.Round(_separation, 3) & " apart, grown " & Math.Round(_grow, 3) & " (edge " & Math.Round(_a, 3) & " was " & Math.Round(__record.BoardEdge, 3) & ")"
-            Dim _not_known As ValueMapper(Of CircuitOM, Boolean) = Function(_ac) Not __record.KnownParts.Contains(_ac)
+            Dim _not_known As Func(Of CircuitOM, Boolean) = Function(_ac) Not __record.KnownParts.Contains(_ac)
             Dim _parts_board As List(Of CircuitOM) = _arrangement_parts(_board)
             Dim _parts_section As List(Of CircuitOM) = _arrangement_parts(_section)
             Dim _outline_section As Outline = _outline_of_parts(_section, _parts_section, Nothing)

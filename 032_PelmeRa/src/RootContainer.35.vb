@@ -203,7 +203,7 @@ Partial Public Class RootContainer
     ''' </summary>
     Public Sub _bring_up_available_switchboards_before(ByVal _switchboard As SwitchBoardOM)
         Dim _anafora = Function(_other As SwitchBoardOM)
-                           ApplyCoupling(_switchboard, _other)
+                           Return ApplyCoupling(_switchboard, _other)
                        End Function
         Dim _options = _available_switchboards(_switchboard, False)
         If _options.Length > 0 Then
@@ -224,7 +224,7 @@ Partial Public Class RootContainer
     ''' </summary>
     Public Sub _bring_up_available_switchboards_after(ByVal _switchboard As SwitchBoardOM)
         Dim _anafora = Function(_other As SwitchBoardOM)
-                           ApplyCouplingAfter(_switchboard, _other)
+                           Return ApplyCouplingAfter(_switchboard, _other)
                        End Function
         Dim _options = _available_switchboards(_switchboard, True)
         If _options.Length > 0 Then
@@ -241,7 +241,7 @@ Partial Public Class RootContainer
     End Sub
     Public Sub _bring_up_available_layout_managers(_switchboard As SwitchBoardOM)
         Dim _anafora = Function(_manager As LayoutManager)
-                           ApplyLayoutManager(_switchboard, _manager)
+                           Return ApplyLayoutManager(_switchboard, _manager)
                        End Function
         Dim _options = _available_layout_managers(_switchboard)
         If _options.Count > 0 Then

@@ -115,9 +115,9 @@ Namespace Layouts
                 Return New gPoint(ProjectX(1), ProjectY(1), 0)
             End Function
 
-            Public MustOverride Function ProjectX(val As Decimal)
+            Public MustOverride Function ProjectX(val As Decimal) As Decimal
 
-            Public MustOverride Function ProjectY(val As Decimal)
+            Public MustOverride Function ProjectY(val As Decimal) As Decimal
 
             Public MustOverride Function ProjectionFactorX() As Integer
 
@@ -179,11 +179,11 @@ Namespace Layouts
             ''' These base versions return Nothing, which converts to 0, so a Cumulative that does
             ''' not override them projects onto the origin.
             ''' </summary>
-            Public Overrides Function ProjectX(val As Decimal)
+            Public Overrides Function ProjectX(val As Decimal) As Decimal
                 Return Nothing
             End Function
 
-            Public Overrides Function ProjectY(val As Decimal)
+            Public Overrides Function ProjectY(val As Decimal) As Decimal
                 Return Nothing
             End Function
 
@@ -232,11 +232,11 @@ Namespace Layouts
                 Return New gPoint(0, -b.Height)
             End Function
 
-            Public Overrides Function ProjectX(val As Decimal)
+            Public Overrides Function ProjectX(val As Decimal) As Decimal
                 Return 0
             End Function
 
-            Public Overrides Function ProjectY(val As Decimal)
+            Public Overrides Function ProjectY(val As Decimal) As Decimal
                 Return -val
             End Function
 
@@ -404,11 +404,11 @@ Namespace Layouts
                 Return New gPoint
             End Function
 
-            Public Overrides Function ProjectX(val As Decimal)
+            Public Overrides Function ProjectX(val As Decimal) As Decimal
                 Return val
             End Function
 
-            Public Overrides Function ProjectY(val As Decimal)
+            Public Overrides Function ProjectY(val As Decimal) As Decimal
                 Return 0
             End Function
 
@@ -538,11 +538,11 @@ Namespace Layouts
             ''' Left projects x negatively, while ProjectionFactorX stays 1, so _rel_symbol keeps
             ''' the raw sign of the offset.
             ''' </summary>
-            Public Overrides Function ProjectX(val As Decimal)
+            Public Overrides Function ProjectX(val As Decimal) As Decimal
                 Return -val
             End Function
 
-            Public Overrides Function ProjectY(val As Decimal)
+            Public Overrides Function ProjectY(val As Decimal) As Decimal
                 Return 0
             End Function
 

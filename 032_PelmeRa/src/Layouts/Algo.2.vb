@@ -409,9 +409,9 @@ x:
                     ' When the primary step points negative, the descending comparison is used, so
                     ' "extreme" follows the primary direction.
                     If stepSum < 0 Then
-                        fun = AddressOf gPoint.GreateDesc
+                        fun = AddressOf GreateDesc
                     Else
-                        fun = AddressOf gPoint.GreateInc
+                        fun = AddressOf GreateInc
                     End If
 
                     If Not _term Then

@@ -188,7 +188,7 @@ Partial Public Class Algo
             Static ConductorHandlers04 As New List(Of Action(Of _conductor_information)) From {AddressOf _ST, AddressOf _STBUSBAR_B}
             Dim element = _info._element
             Dim _e_off = Primary.OriginPoint(element.Internal._Box)
-            Dim _offc = element.ConductorExtent
+            Dim _offc As Double = element.ConductorExtent
             Dim _padded = New gPoint(RoutePadX * (_offc + _padX), RoutePadY * (_offc + _padY))
             Dim nw = _e_off + _padded
             Dim _ds = nw - _info._p1

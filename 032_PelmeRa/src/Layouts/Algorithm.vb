@@ -31,11 +31,11 @@ Namespace Layouts
             ''' The Right direction travels along +X, so a distance maps fully onto X and
             ''' contributes nothing to Y.
             ''' </summary>
-            Public Overrides Function ProjectX(ByVal val As Decimal) As Object
+            Public Overrides Function ProjectX(ByVal val As Decimal) As Decimal
                 Return val
             End Function
 
-            Public Overrides Function ProjectY(ByVal val As Decimal) As Object
+            Public Overrides Function ProjectY(ByVal val As Decimal) As Decimal
                 Return 0
             End Function
 
@@ -228,11 +228,11 @@ Namespace Layouts
             ''' <summary>
             ''' Top travels along +Y with a positive factor, so Y keeps the sign of the value.
             ''' </summary>
-            Public Overrides Function ProjectX(ByVal val As Decimal) As Object
+            Public Overrides Function ProjectX(ByVal val As Decimal) As Decimal
                 Return 0
             End Function
 
-            Public Overrides Function ProjectY(ByVal val As Decimal) As Object
+            Public Overrides Function ProjectY(ByVal val As Decimal) As Decimal
                 Return val
             End Function
 
@@ -396,7 +396,7 @@ Namespace Layouts
                 End Select
             End Function
 
-            Public Overrides Function ProjectX(ByVal val As Decimal) As Object
+            Public Overrides Function ProjectX(ByVal val As Decimal) As Decimal
                 Return 0
             End Function
 
@@ -404,7 +404,7 @@ Namespace Layouts
             ''' Bottom travels along -Y, so values are negated, while ProjectionFactorY stays 1 and
             ''' carries no sign.
             ''' </summary>
-            Public Overrides Function ProjectY(ByVal val As Decimal) As Object
+            Public Overrides Function ProjectY(ByVal val As Decimal) As Decimal
                 Return -val
             End Function
 

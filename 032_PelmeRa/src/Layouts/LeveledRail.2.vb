@@ -1145,7 +1145,7 @@ Namespace Layouts
             Dim _trailing_level_needed As Boolean = _ways_in_last_level < _ways_per_level
 
             ' Running total of the modules held by the graphics above the level being set. Each
-            ' lower level's default property receives this total.
+            ' lower level's WayOffset receives this total.
             Dim _me As UInteger = _new_number_of_modules
             Dim _number_of_modules As UInteger
             ' Trailing ways that are not fewer than _ways_per_level give the top feeder the
@@ -1161,7 +1161,7 @@ Namespace Layouts
             For i As Integer = 0 To _lower_levels.Count - 2
                 lvl = _lower_levels(i)
                 lvl._resize(_new_number_of_modules, VDFTypes.FeederSide.One)
-                lvl(VDFTypes.FeederSide.One) = _me
+                lvl.WayOffset(VDFTypes.FeederSide.One) = _me
                 _me += _new_number_of_modules
             Next
 
@@ -1173,7 +1173,7 @@ Namespace Layouts
                     lvl._resize(_new_number_of_modules, VDFTypes.FeederSide.One)
                 End If
 
-                lvl(VDFTypes.FeederSide.One) = _me
+                lvl.WayOffset(VDFTypes.FeederSide.One) = _me
             End If
 
         End Sub

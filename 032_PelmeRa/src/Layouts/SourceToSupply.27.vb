@@ -24,7 +24,7 @@ Namespace Layouts
                 If Not root_container._copying_db Then
                     _check_undo()
                     Internal._make_open(u)
-                    _closed = False
+                    _closed._val = False
                 End If
             End If
 		End Sub
@@ -34,7 +34,7 @@ Namespace Layouts
 		Protected Sub ConditionalMakeOpen(ByVal _other_board As SwitchBoardOM)
 			_check_undo()
 			' An index of -1 means no active supply, so the board is opened internally at index 0.
-			If _active_supply_index <> -1 Then MakeOpen(_other_board) Else _make_open_internal(_other_board, 0)
+			If _active_supply_index._val <> -1 Then MakeOpen(_other_board) Else _make_open_internal(_other_board, 0)
 		End Sub
 		Protected Sub _make_open(ByVal _other_board As SwitchBoardOM)
 			_check_undo()

@@ -76,8 +76,8 @@ Namespace Layouts
         Public Sub _Defaults()
 
             ' The New constraint on ContainerType lets Activator build the empty containers.
-            _switchboards = Activator.CreateInstance(Of ContainerType)()
-            _supplies = Activator.CreateInstance(Of ContainerType)()
+            _switchboards = System.Activator.CreateInstance(Of ContainerType)()
+            _supplies = System.Activator.CreateInstance(Of ContainerType)()
             _active_switchboard = True
             _initialize_references()
 

@@ -51,6 +51,14 @@ namespace MiviTro.Professional.Constants
         /// Constant specifying filtering of entities over the removal from a selection.
         /// </summary>
         FILTERFIG_DESELECT = 207,
+        /// <summary>
+        /// Constant specifying filtering of entities over erasing.
+        /// </summary>
+        vdConstFilterFigEraseFig = 208,
+        /// <summary>
+        /// Constant specifying filtering of entities over mirroring.
+        /// </summary>
+        vdConstFilterFigMirror = 209,
        
     }
 }
