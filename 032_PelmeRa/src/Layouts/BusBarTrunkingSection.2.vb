@@ -289,7 +289,7 @@ Namespace Layouts
         End Sub
 #End Region
 
-        Protected Overridable Sub _do_the_add_switchboard(_switchboard As SwitchBoardOM, _index As UInt32)
+        Protected Overrides Sub _do_the_add_switchboard(_switchboard As SwitchBoardOM, _index As UInt32)
             ' Always installs at supply index 0, whatever slot index is passed in.
             _switchboard.InstallPowerSupplyAt(Me, 0UI, Me._obtain_root_container(), _switchboard.FormerIndexFromSupply)
         End Sub

@@ -147,14 +147,14 @@ Namespace Layouts
             If Not _conversion_operation Then
                 ga.LayoutDependentReceiver(pc.Orientation)
             Else
-                ga.LayoutDependentReceiver(_mirror(Internal.AbsoluteOrientation))
+                ga.LayoutDependentReceiver(Algo._mirror(Internal.AbsoluteOrientation))
             End If
             If was_contained Then
                 new_layout.Layer(False) = Layer(False)
                 ga.DeleteConductors()
             End If
             If busbarflag Then
-                ResultHalfLength = new_layout.List.HalfLength
+                ResultHalfLength = DirectCast(new_layout.List, Groups._ContainerPair).HalfLength
             End If
 
             ' A conversion keeps each circuit at its old index, and any other rebuild goes through
@@ -342,7 +342,7 @@ Namespace Layouts
 
         Protected ReadOnly Property MirroredOrientation As Algo.Relative
             Get
-                Return _mirror(Orientation2)
+                Return Algo._mirror(Orientation2)
             End Get
         End Property
 
