@@ -389,7 +389,7 @@ Partial Public Class RootContainer
 		_ActivePolyline = Nothing : _ActivePolylineShape = Nothing
 
 		' hovered item
-		Dim mouse_loc As Point = New Point(e.Location)
+		Dim mouse_loc As Point = e.Location
 
 		Dim entities As New vdArray(Of vdFigure)
 		Dim entities_matrix As New vdArray(Of Matrix)

@@ -330,7 +330,7 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
         Dim _node = given_node
         If parent_switchboad.LayoutManager Is Nothing Then
             parent_switchboad.CheckFixLayoutManager()
-            Dim _manager As Layouts.LayoutManager = parent_switchboad.LayoutManager
+            Dim _manager As Primitives.LayoutOM = parent_switchboad.LayoutManager
         End If
 
         ' When install_right is set, the new board goes after the parent. Otherwise the new board

@@ -366,7 +366,7 @@ Partial Public Class RootContainer
                         _ties_functions.Add(New Object() {"Install tie board after", True})
                         _ties_functions.Add(New Object() {"Install tie board before", True})
                         _ties_functions.Add(New Object() {"Tie to...", True})
-                        Dim _all_ties As List(Of TieConnection) = _ties.Where(Function(t As TieConnection) t.HasSwitchboard(First)).ToList
+                        Dim _all_ties As List(Of TieConnection) = _ties.Where(Function(t As TieConnection) t.IsEnd(First)).ToList
                         If _all_ties.Count > 0 Then
                             ' The separator divides the fixed tie entries from the per-tie
                             ' entries that follow.

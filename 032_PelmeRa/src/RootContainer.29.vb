@@ -290,7 +290,7 @@ Partial Public Class RootContainer
     ''' supplies is marked as occupied by this switchboard.
     ''' </summary>
     Public Sub _consideration_for_bstsections(ByVal _switchboard As SwitchBoardOM)
-        For Each source In _switchboard.Supplies
+        For Each source As CircuitOM In _switchboard.Supplies
             If _switchboard.ActiveSupply Is source Then
                 If TypeOf _switchboard.ActiveSupply Is BusBarTrunkingSectionOM Then
                     DirectCast(CType(_switchboard.ActiveSupply, BusBarTrunkingSectionOM), BusBarTrunkingSectionOM).HasOccupiedSupplyBySwitchboard = False
@@ -502,7 +502,7 @@ ____escape:
 
                 ' Other ties on either board are synced only if that board already had a tie
                 ' before this one.
-                If Me._ties.Any(Function(_tie) _tie IsNot _new_tie AndAlso (_tie._sb1 Is __sb OrElse _tie._sb2 Is __sb)) Then
+                If Me._ties.Any(Function(_tie) _tie IsNot _new_tie AndAlso (_tie.EndA Is __sb OrElse _tie.EndB Is __sb)) Then
                     Me._sync_ties_at(__sb)
                 End If
 

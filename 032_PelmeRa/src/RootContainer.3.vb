@@ -70,7 +70,7 @@ Partial Public Class RootContainer
             Return
         End Try
         If version = "b1" AndAlso Atoms.Count > 0 Then
-            ElectricalOMCommon.Functions.BetaRecreateSupply = CType(Atoms(0).TreeNode, ElectricalOMCommon.supply)
+            ElectricalOMCommon.Functions.BetaRecreateSupply = CType(Atoms.Item(0).TreeNode, ElectricalOMCommon.supply)
         End If
         pX = CDbl(info.GetValue("px", GetType(Double)))
         pY = CDbl(info.GetValue("py", GetType(Double)))

@@ -766,7 +766,8 @@ Partial Public Class RootContainer
         Me._copy_for_undo()
 
         Dim _anafora1 = Function(_selection As SupplySelectionX.SupplySelection)
-                            ReconnectOrphan(_selection, _group)
+                            Dim _capture As New ReconnectCapture(Nothing) With {.Circuit2 = _group, .Root = Me}
+                            _capture.ReconnectOrphan(_selection)
                         End Function
 
 

@@ -427,7 +427,7 @@ Partial Public Class RootContainer
         _w.Add(New SupplySelectionX.TieWayItem(_boards, Nothing, "Tie"))
         ' ToList snapshots the ties. Each existing tie of the picked board adds an in-between
         ' choice after the direct "Tie" choice, which always comes first.
-        For Each _t In _ties.Where(Function(_q) _q.isConnected(_boards, False)).ToList()
+        For Each _t In _ties.Where(Function(_q) _q.Ties(_boards)).ToList()
             _w.Add(New SupplySelectionX.TieWayItem(_boards, _t, "Tie, in between " & _board_text(_boards) & " and " & _board_text(_t.OtherEnd(_end_at(_t, _boards)))))
         Next
 

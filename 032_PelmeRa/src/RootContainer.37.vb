@@ -21,7 +21,7 @@ Partial Public Class RootContainer
         Dim _at_board = _ties.Where(Function(_t) _t.Ties(_going)).ToList
         If _at_board.Count = 0 Then Return True
         Dim _shifting = _at_board.Where(Function(_t) _t IsNot _excluding).ToList
-        Dim _rail As TieConnection = _at_board.FirstOrDefault(Function(_t) _t.LoopA)
+        Dim _rail As TieConnection = _at_board.FirstOrDefault(Function(_t) _t.Ring)
         ' A plain pair is exactly two ties whose far boards are neither the same board nor already
         ' tied to each other; only then can they be joined without making a self link or a second
         ' link between the same two boards.
@@ -39,7 +39,7 @@ Partial Public Class RootContainer
             Dim _far As SwitchBoardOM = _tie.OtherEnd(_end_at(_tie, _going))
             Dim _dead = _tie.DeadEnd Is _far
 
-            ' In a plain pair that has a LoopA tie, no far board is checked for loss of supply.
+            ' In a plain pair that has a Ring tie, no far board is checked for loss of supply.
             If Not _plain_pair OrElse _rail Is Nothing Then
                 ' Outside a plain pair, only the _excluding tie gets past this test, because every
                 ' other tie is carried with the board.

@@ -1110,7 +1110,7 @@ Partial Public Class RootContainer
                                     If Not _board Is Nothing Then
 
                                         If Not _board.LayoutManager Is Nothing Then
-                                            _board.LayoutManager.Page(CType(_board, CircuitOM), Nothing)
+                                            _board.LayoutManager.Page(CType(_board, CircuitOM))
                                         End If
 
                                     Else

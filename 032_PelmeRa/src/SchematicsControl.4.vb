@@ -116,7 +116,7 @@ Partial Public Class SchematicsControl
             If Not _ptr_root._ActivePolyline Is Nothing Then
                 If Not _ptr_root._ActivePolylineShape Is Nothing Then
                     Dim pl As vdPolyline = _ptr_root._ActivePolyline
-                    Dim plcs As CustomFigure = _ptr_root._ActivePolylineShape
+                    Dim plcs As PolyLine = _ptr_root._ActivePolylineShape
                     ' Vertices are copied through the shape's ECSMatrix so that the handles
                     ' land where the polyline appears, not at its local coordinates.
                     Dim vl = New Vertexes(pl.VertexList.GetTransformCopy(plcs.ECSMatrix))

@@ -157,7 +157,7 @@ Partial Public Class SchematicsControl
         Return Nothing
     End Function
     Private Function _export_method_color(f As vdFigure) As Drawing.Color
-        If ColoringMethod = EnumColoringMethod.None Then Return Drawing.Color.Empty
+        If ColoringMethod = EnumColoringMethod.Normal Then Return Drawing.Color.Empty
         Dim n = _figure_node(f)
         If n Is Nothing OrElse n.TreeView Is Nothing Then Return Drawing.Color.Empty
         Return ColoringMethodColor(n)

@@ -125,7 +125,7 @@ Namespace Layouts
             If Not Me._no_layout_handler_after And Not _obtain_root_container.NoLayoutAfter Then
                 AfterModification()
                 If _do_overlapping Then
-                    _obtain_root_container._overlapping(Me)
+                    _obtain_root_container._overlapping(Me, 0)
                 End If
             Else
                 Update()

@@ -538,7 +538,7 @@ Namespace Layouts
             ' several shifts are chained.
             If _finish Then
                 _atoms._reset_coords_no_order()
-                _reset_switchboards_indexes_internal(_atoms, _managed_switchboards, _all_switchboards)
+                _reset_switchboards_indexes_internal(_atoms, _managed_switchboards, _all_switchboards, True)
             End If
         End Sub
 

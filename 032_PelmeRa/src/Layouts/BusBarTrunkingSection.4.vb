@@ -442,7 +442,7 @@ Partial Public Class BusBarTrunkingSection(Of SourceType As {New, Class, FeederO
         Dim _minus = 0UI
         ' _minus counts the leading nodes without a section tag. With five nodes, two of them
         ' leading, _start_of_decks is 3.
-        For Each _d In _collec
+        For Each _d As ElectricalOMCommon.Tree.TreeNode In _collec
             Dim _c = TryCast(_d.ExtendedTag, BusBarTrunkingSectionOM)
             If _c Is Nothing Then
                 _minus += 1UI

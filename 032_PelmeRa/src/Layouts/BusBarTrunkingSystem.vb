@@ -91,7 +91,7 @@ Namespace Layouts
                 _created_section_orientation = CType(_created_section, BusBarTrunkingSectionOM)
 
                 'Calculate the transformation and perform it.
-                _created_section.Reorientate(_section_transformation * _tentative_trunk_transformation)
+                CType(_created_section, LayoutOM).Reorientate(_section_transformation * _tentative_trunk_transformation)
                 _created_section_orientation.TrunkOrientation = _tentative_trunk_orientation
                 _created_section_orientation.OriginalTrunkOrientation = _tentative_trunk_orientation
 
@@ -158,7 +158,7 @@ Namespace Layouts
             _created_section_orientation = CType(_created_section, BusBarTrunkingSectionOM)
 
             'Calculate the transformation and perform it.
-            _created_section.Reorientate(_section_transformation *
+            CType(_created_section, LayoutOM).Reorientate(_section_transformation *
                                          Internal.ECSMatrix() *
                                          _obtain_trunking_orientation_for_direct_insertion(_trunking_orientation), True, True, Not preserve_for_inbetween_insertion)
 

@@ -1794,7 +1794,7 @@ Namespace Layouts
         End Sub
 
         Public Overridable Overloads Sub _update_spare_label(ByVal _circuit As CircuitOM)
-            MyBase._update_spare_label(_circuit)
+            MyBase._update_spare_label(_circuit, -1)
             If NumberOfLevels <= 0 Then Exit Sub
             Dim _index As Integer = _index_of(_circuit)
             If _index <> -1 Then

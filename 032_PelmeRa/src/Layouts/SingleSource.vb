@@ -68,7 +68,7 @@ Namespace Layouts
             End If
 
             Me.Internal._reset_connections_suppress_event(0, VDFTypes.FeederSide.Two)
-            Dim connection_point As New MiviTro.Geometry.gPoint(Me.Internal._devices_b._connections(0))
+            Dim connection_point As New MiviTro.Geometry.gPoint(CType(Me.Internal._devices_b._connections(0), MiviTro.Geometry.gPoint))
             Me.Internal._remove_conductor_extensions(0, VDFTypes.FeederSide.Two)
             Dim cnd As New VDFTypes.ConductorExtension(Me._minimum_extension_supply_side_b)
             If _color IsNot Nothing Then

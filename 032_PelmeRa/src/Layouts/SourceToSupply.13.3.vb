@@ -109,7 +109,7 @@ Namespace Layouts
             If _inclusive Then
                 ' The pairs and boards of previous boards are inserted at the front, so both lists
                 ' end in left-to-right order. Each pair links _source to a board.
-                _pairs.Insert(0, New Algo.Triplet(_source, Me))
+                _pairs.Insert(0, New Algo.Triplet(_source, Me, Nothing))
                 _list.Insert(0, Me)
             End If
 

@@ -334,7 +334,7 @@ Namespace Layouts
             'Find the circuits with the same reference an d replace by the new one
             For i As Integer = 0 To _supplies.Length - 1
                 If _supplies(i) Is _old_supply Then
-                    _supplies(i) = _new_supply
+                    _supplies.Item(i) = _new_supply
                 End If
             Next
             If _layout_manager._val Is _old_supply Then

@@ -124,9 +124,9 @@ Namespace Layouts
             ' The sign of xa + xb picks whether conductors are compared by x or by y when
             ' searching for the main node.
             If xa + xb < 0 Then
-                _same_orientation_function = AddressOf _vector_same_x
+                _same_orientation_function = AddressOf compare_right_down
             Else
-                _same_orientation_function = AddressOf _vector_same_y
+                _same_orientation_function = AddressOf compare_top_left
             End If
 
             ' The main node starts at the first conductor and is replaced whenever the comparison

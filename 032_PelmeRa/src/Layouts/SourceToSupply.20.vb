@@ -27,7 +27,7 @@ Namespace Layouts
 
         Protected Sub _add_from_coupled_switchboards_right(_pairs As List(Of Triplet), _list As List(Of CircuitOM), _source As CircuitOM, Optional _inclusive As Boolean = True) Implements SwitchBoardOM._add_from_coupled_switchboards_right
 
-            If _inclusive Then _pairs.Add(New Triplet(_source, Me)) : _list.Add(Me) ''' Consider the new pair
+            If _inclusive Then _pairs.Add(New Triplet(_source, Me, Nothing)) : _list.Add(Me) ''' Consider the new pair
 
             If _next_switchboard._val IsNot Nothing Then
                 ' The active next board is checked for Nothing as well as the stored next board.
@@ -167,7 +167,7 @@ Namespace Layouts
         Public Overrides Sub _HandleAdjustment(Optional _side As FeederSide = FeederSide.One) Implements Primitives.LayoutOM._HandleAdjustment
             If Not (Me._is_central) Then
                 Me.Update()
-                DirectCast(_obtain_central_switchboard, ExtendableOM)._HandleAdjustment()
+                DirectCast(_obtain_central_switchboard, LayoutOM)._HandleAdjustment()
                 Exit Sub
             End If
             MyBase._HandleAdjustment()
@@ -180,7 +180,7 @@ Namespace Layouts
         Public Overrides Sub _HandleAdjustmentDistributionCircuits(Optional _side As FeederSide = FeederSide.One) Implements Primitives.LayoutOM._HandleAdjustmentDistributionCircuits
             If Not (Me._is_central) Then
                 Me.Update()
-                DirectCast(_obtain_central_switchboard, ExtendableOM)._HandleAdjustmentDistributionCircuits()
+                DirectCast(_obtain_central_switchboard, LayoutOM)._HandleAdjustmentDistributionCircuits()
                 Exit Sub
             End If
             MyBase._HandleAdjustmentDistributionCircuits()

@@ -34,7 +34,7 @@ Namespace Layouts
 		Protected Sub ConditionalMakeOpen(ByVal _other_board As SwitchBoardOM)
 			_check_undo()
 			' An index of -1 means no active supply, so the board is opened internally at index 0.
-			If _active_supply_index._val <> -1 Then MakeOpen(_other_board) Else _make_open_internal(_other_board, 0)
+			If _active_supply_index._val <> -1 Then MakeOpen(_other_board, False) Else _make_open_internal(_other_board, 0)
 		End Sub
 		Protected Sub _make_open(ByVal _other_board As SwitchBoardOM)
 			_check_undo()
@@ -64,29 +64,6 @@ Namespace Layouts
             End If
 			Return False
 		End Function
-        Public Sub _open_close_pre_op(ByRef _guid As Guid, ByVal _root_container As RootContainer, ByVal _switchboard As SourceToSupply(Of SourceType, ContainerType), Optional ByVal forParallel As Boolean = False)
-            _check_undo()
-            ' These steps run in order. The other board takes over this layer, paddings and
-            ' objects and becomes floating. Only then is this board detached from the layout
-            ' manager, the group and the drawing, and opened. Its nodes are moved last.
-            _changing_supply = True
-            _switchboard._changing_supply = True
-            _switchboard._Layer = Layer(False)
-            ' This disables layout and returns the guid through ByRef. Only _make_closed_post_op
-            ' re-enables layout with it, so the two must always run as a pair around
-            ' MakeClosedOtherSwitchboard.
-            _guid = _root_container.DisableLayout()
-            _replace_all_conductor_paddings(_switchboard)
-            _switchboard._mirror_db(Me)
-            _switchboard._point_to_same_objects(Me)
-            _switchboard.__active_switchboard = False
-            _switchboard.Floating = True
-            _remove_to_layout_manager()
-            _remove_figure_to_vdgroup()
-            RemoveFigure()
-            _make_open(_switchboard)
-            _switchboard._move_nodes(TreeNode)
-        End Sub
     End Class
 
 End Namespace

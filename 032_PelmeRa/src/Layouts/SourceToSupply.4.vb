@@ -208,7 +208,7 @@ Namespace Layouts
             _previous_switchboard._val = _repaired_circuit(_previous_switchboard._val)
             _switchboard_next._val = _repaired_circuit(_switchboard_next._val)
             _switchboard_previous._val = _repaired_circuit(_switchboard_previous._val)
-            Dim __switchboards As Container(Of CircuitOM) = _switchboards
+            Dim __switchboards As Container(Of CircuitOM) = CObj(_switchboards)
             ' Slots holding boards that are not presentation copies are emptied, so the
             ' presentation copy keeps no live boards. The store length stays the same, and the
             ' count never goes below zero.

@@ -73,7 +73,7 @@ Namespace Layouts
 
                 indexes = _phase_indexes(conductor.Phase)
 
-                If (TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Switchboard) AndAlso CType(TreeNode, Switchboard)._TransformerInverter Then
+                If (TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Switchboard) AndAlso CType(TreeNode, ElectricalOMCommon.db)._TransformerInverter Then
                     '26/03/25
                     indexes = New Integer(0) {}
                 End If

@@ -494,7 +494,7 @@ Namespace Layouts
         ''' and so on, in the order _obtain_downstream_sections returns them.
         ''' </summary>
         Public Shared Sub _label_section_below(_circuit As BusBarTrunkingSectionOM, ByVal _sections_count As UInt32)
-            Dim _downstream_sections = _circuit._obtain_downstream_sections
+            Dim _downstream_sections = CType(_circuit, GroupOM)._obtain_downstream_sections
             _sections_count += 1
             _circuit._apply_section_label("Section " & _sections_count.ToString)
             _sections_count += 1

@@ -58,7 +58,7 @@ Namespace VDFTypes
             Return New Bridge(Me)
         End Function
         Public Overrides Function _grip_selection_type() As Primitives.GripSelection
-            Return GripSelection.Bridge Or MyBase._grip_selection_type
+            Return Primitives.GripSelection.Bridge Or MyBase._grip_selection_type
         End Function
         Public Overrides Sub FillShapeEntities(ByRef entities As MiviTro.Professional.vdCollections.vdEntities)
             MyBase.FillShapeEntities(entities)

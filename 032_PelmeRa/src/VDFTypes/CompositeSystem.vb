@@ -368,19 +368,19 @@ Namespace VDFTypes
         End Sub
 
         Public Overridable Sub _layout_final_circuits(container_index As UInteger, elements As Container(Of Primitives.CircuitOM), pX As Double, pY As Double)
-            _components(container_index)._layout_final_circuits(elements, pX, pY, Me, container_index, Nothing)
+            CType(_components(container_index), ComponentFeeder)._layout_final_circuits(elements, pX, pY, Me, container_index, Nothing)
         End Sub
 
         Public Sub _layout_distribution_circuits_auto_mode(container_index As UInteger, elements As Groups.Container(Of Primitives.CircuitOM), _box As Box, pX As Double, pY As Double)
-            _components(container_index)._layout_distribution_circuits_auto_mode(elements, _box, pX, pY)
+            CType(_components(container_index), ComponentFeeder)._layout_distribution_circuits_auto_mode(elements, _box, pX, pY)
         End Sub
 
         Public Sub _draw_conductor(container_index As UInteger, elements As Container(Of Primitives.CircuitOM), pX As Double, pY As Double, circuit As Primitives.CircuitOM)
-            _components(container_index)._draw_conductor(elements, pX, pY, circuit, Me, container_index)
+            CType(_components(container_index), ComponentFeeder)._draw_conductor(elements, pX, pY, circuit, Me, container_index)
         End Sub
 
         Public Sub _draw_conductor_groups(container_index As UInteger, elements As Container(Of Primitives.CircuitOM), elements_grps As Object, pX As Double, pY As Double, circuit As Primitives.CircuitOM)
-            _components(container_index)._draw_conductor_groups(elements, elements_grps, pX, pY, circuit, Me, container_index)
+            CType(_components(container_index), ComponentFeeder)._draw_conductor_groups(elements, elements_grps, pX, pY, circuit, Me, container_index)
         End Sub
 
         Public Sub _reset_connections(container_index As UInteger)

@@ -560,13 +560,13 @@ Namespace VDFTypes
                 ' has an extent.
                 Dim __w As Matrix = _shape.ECSMatrix * _figure_world
                 __result = Nothing
-                Dim __add As New ItemAction2(Of Box)(
+                Dim __add As New Action(Of Box)(
                     Sub(__bx As Box)
                         If __bx IsNot Nothing AndAlso Not __bx.IsEmpty Then
                             If __result Is Nothing Then
                                 __result = __bx
                             Else
-                                __result.Union(__bx)
+                                __result.AddBox(__bx)
                             End If
                         End If
                     End Sub)

@@ -214,7 +214,7 @@ Namespace VDFTypes
             _label_two.setDocumentDefaults()
             _set_label_two(label)
             If _scale Then
-                _label_two_scale()
+                _standard_label_two_scale()
             Else
                 ' With scaling skipped, the figure is updated only if label two was scaled before.
                 If _label_two_scaled Then

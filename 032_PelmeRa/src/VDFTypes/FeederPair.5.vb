@@ -614,7 +614,7 @@ Partial Public Class FeederPair
             End If
 
             For Each _way As LabelRectangle In _ways_b.shapes
-                _way._change_phase(_phase, p)
+                _way._change_phase(_phase, p, "")
             Next
 
             Update()

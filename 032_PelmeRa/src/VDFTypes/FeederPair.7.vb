@@ -385,7 +385,7 @@ Partial Public Class FeederPair
 
     Protected Overridable Sub _explode_ways_side_b(ByVal e As MiviTro.Professional.vdCollections.vdEntities)
 
-        For Each way In _ways_b.shapes
+        For Each way As MiviTro.Professional.vdPrimaries.vdFigure In _ways_b.shapes
             _explode_way(way, e)
         Next
 

@@ -111,7 +111,7 @@ Namespace VDFTypes
         ''' Both labels start white, and both delegates do nothing until a hatch or label one is
         ''' applied.
         ''' </summary>
-        Private Sub _Defaults()
+        Protected Sub _Defaults()
             _label_one_pen_color = Color.White
             _label_two_pen_color = Color.White
             _apply_hatch_rectangle = AddressOf _do_nothing

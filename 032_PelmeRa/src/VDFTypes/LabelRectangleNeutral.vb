@@ -40,7 +40,7 @@ Public Class LabelRectangleNeutral
         While enu.MoveNext()
             Dim entry As SerializationEntry = DirectCast(enu.Current, SerializationEntry)
             If entry.Name = "_pl_newtral" Then
-                _pl_newtral = _deserialize(Of vdLine)(info.GetValue("_pl_newtral", GetType(Byte())))
+                _pl_newtral = _deserialize(Of vdPolyline)(info.GetValue("_pl_newtral", GetType(Byte())))
             ElseIf entry.Name = "_side" Then
                 _side = info.GetValue("_side", GetType(Integer))
             End If

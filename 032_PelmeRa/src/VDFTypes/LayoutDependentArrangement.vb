@@ -233,7 +233,7 @@ Namespace VDFTypes
             Else
                 index = _components.Count - 1
             End If
-            Dim comp As Component = _components.Item(index)
+            Dim comp As ComponentFeeder = _components.Item(index)
             ' _extension is typed Object, so the members used below resolve at run time. A missing
             ' member throws MissingMemberException rather than failing to compile.
             Dim _extension As Object = comp.D._extension(_dyn_alt)

@@ -285,7 +285,7 @@ Namespace VDFTypes
             End Try
             ' These keys may be missing, so entries are scanned by name instead of calling
             ' GetValue, which throws on a missing name.
-            For Each _s As Serialization.SerializationEntry In info
+            For Each _s As Runtime.Serialization.SerializationEntry In info
                 If _s.Name = "_supply_standard_breadth" Then _supply_standard_breadth = info.GetValue(_s.Name, GetType(Double))
                 If _s.Name = "_side_b_visible" Then _side_b_visible = info.GetValue(_s.Name, GetType(Integer))
             Next

@@ -608,7 +608,7 @@ Namespace VDFTypes
    Dim height = _label_two.BoundingBox.Height
    _set_label_two(label)
    If _scale Then
-    _label_two_scale()
+    _standard_label_two_scale()
    ElseIf _label_two_scaled Then
     Update()
    End If

@@ -108,7 +108,7 @@ Namespace VDFTypes
         End Function
 
         Public Overrides Sub _mirror_labels(_other_shape As BaseShape)
-            MyBase._mirror_labels_internal(_other_shape)
+            MyBase._mirror_labels(_other_shape)
         End Sub
     End Class
 

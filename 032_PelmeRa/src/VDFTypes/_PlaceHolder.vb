@@ -39,7 +39,7 @@ Public Class _PlaceHolder
     ''' shape's own coordinates. TransformBy is applied to _b itself, not to a copy.
     ''' </summary>
     Protected Overridable Function _label_one_insertion_point_sanitized(_b As Geometry.Box) As Geometry.gPoint
-        Dim local_matrix = _inner_ecs() * _outer_ecs()
+        Dim local_matrix = _inner_ecs() * _outer_ecs
         Dim _label_box As New Geometry.Box(_label_one.BoundingBox)
 
         Dim m1 As Geometry.Matrix = _inner_ecs.Clone
@@ -75,7 +75,7 @@ Public Class _PlaceHolder
     ''' </summary>
     Protected Overrides Function _label_two_insertion_point_sanitized(_b As Geometry.Box) As Geometry.gPoint
         If _label_two IsNot Nothing Then
-            Dim local_matrix = _inner_ecs() * _outer_ecs()
+            Dim local_matrix = _inner_ecs() * _outer_ecs
 
             Dim _label_box As New Geometry.Box(_label_two.BoundingBox)
 
