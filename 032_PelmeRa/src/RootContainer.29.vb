@@ -215,7 +215,7 @@ Partial Public Class RootContainer
                 ' after the install.
                 If group.Small3ph AndAlso dbb.kind = Elements.KIND.Business AndAlso Not dbb.isSwitchboard Then
                     If _switchboard.Phase = ElectricalOMCommon.Elements.Phase.L1N_L2N_L3N Then
-                        board.Regrow()
+                        CType(board, ExposedLayoutOM).Regrow()
                     End If
                 End If
             End If

@@ -36,12 +36,12 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
             ' already closer than 6 before anything grew is not pushed.
             _adjustment = Math.Min(Math.Max(0.0, 6.0 - _separation), _grow)
             _cause = "boards " & Math.Round(_separation, 3) & " apart, grown " & Math.Round(_grow, 3) & " (edge " & Math.Round(_a, 3) & " was " & Math.Round(__record.BoardEdge, 3) & ")"
-            Dim _not_known As Func(Of CircuitOM, Boolean) = Function(_ac) Not __record.KnownParts.Contains(_ac)
+            Dim _not_known As Func(Of CircuitOM, Boolean) = Function(_ac) Not __record.Parts.Contains(_ac)
             Dim _parts_board As List(Of CircuitOM) = _arrangement_parts(_board)
             Dim _parts_section As List(Of CircuitOM) = _arrangement_parts(_section)
             Dim _outline_section As Outline = _outline_of_parts(_section, _parts_section, Nothing)
             Dim _outline_board As Outline = _outline_of_parts(_board, _parts_board, Nothing)
-            ' The slices hold only parts missing from the record's KnownParts, so the hanging
+            ' The slices hold only parts missing from the record's Parts, so the hanging
             ' growth below measures new parts only.
             Dim _outline_section_slice As Outline = _outline_of_parts(_section, _parts_section, _not_known)
             Dim _outline_board_slice As Outline = _outline_of_parts(_board, _parts_board, _not_known)

@@ -197,7 +197,7 @@ Namespace Layouts
         ''' the upstream db, which is the first non-extension ancestor. This only happens when that
         ''' db is a LeveledOM with levels. The base step always runs last.
         ''' </summary>
-        Protected Overridable Sub _added_post_op_finally(ByVal node As ElectricalOMCommon.Tree.TreeNode)
+        Protected Overrides Sub _added_post_op_finally(ByVal node As ElectricalOMCommon.Tree.TreeNode)
 
             If Me.Copying Then Return
 

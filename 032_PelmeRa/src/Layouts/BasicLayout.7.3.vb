@@ -249,7 +249,7 @@ Namespace Layouts
         ''' Copies only into an empty slot. An occupied slot is left as is, with no undo entry and
         ''' no padding change.
         ''' </summary>
-        Public Overridable Sub _AddCopy(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger) Implements Primitives.LayoutOM._AddCopy
+        Public Overrides Sub _AddCopy(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger) Implements Primitives.LayoutOM._AddCopy
             If (Me.Atoms(idx) Is Nothing) Then
                 Me._check_undo()
                 MyBase._AddCopy(where, idx)
@@ -444,7 +444,7 @@ Namespace Layouts
             ' A device is built only when the supply has an EAC protection device.
             If (_meter_block_name IsNot Nothing) Then
 
-                Return New PowerSource.SpecialDeviceTwo(_meter_block_name.SymbolName, _meter_block_name.getShortDescription(DirectCast(Me.TreeNode, ElectricalOMCommon.supply).EACdeviceSettings, DirectCast(Me.TreeNode, ElectricalOMCommon.supply).EACProtectionDevicePoles, DirectCast(Me.TreeNode, ElectricalOMCommon.supply).ParallelProtection, False, Nothing, False, False, True, Nothing, False))
+                Return New PowerSource.SpecialDeviceTwo(_meter_block_name.SymbolName, _meter_block_name.getShortDescription(DirectCast(Me.TreeNode, ElectricalOMCommon.supply).EACdeviceSettings, DirectCast(Me.TreeNode, ElectricalOMCommon.supply).EACProtectionDevicePoles, DirectCast(Me.TreeNode, ElectricalOMCommon.supply).ParallelProtection, False, Nothing, Nothing, False, False, True, Nothing, False))
 
             End If
         End Function

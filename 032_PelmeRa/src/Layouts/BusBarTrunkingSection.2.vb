@@ -294,7 +294,7 @@ Namespace Layouts
             _switchboard.InstallPowerSupplyAt(Me, 0UI, Me._obtain_root_container(), _switchboard.FormerIndexFromSupply)
         End Sub
 
-        Protected Overridable Sub _added_post_op_finally(node As ElectricalOMCommon.Tree.TreeNode)
+        Protected Overrides Sub _added_post_op_finally(node As ElectricalOMCommon.Tree.TreeNode)
             If Not Copying Then
                 Dim _section = TryCast(node.ExtendedTag, BusBarTrunkingSectionOM)
                 ' Child sections inherit this section's ForceSideTwo unless a copy is being made,

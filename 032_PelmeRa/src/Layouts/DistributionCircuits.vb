@@ -59,7 +59,7 @@ Namespace Layouts
             End If
         End Sub
 
-        Protected Sub _remove_protective_device_cpd(index As UInt32, side As VDFTypes.FeederSide, _offset As UInt32, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
+        Protected Overloads Sub _remove_protective_device_cpd(index As UInt32, side As VDFTypes.FeederSide, _offset As UInt32, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
             RemoveCPD(index, lindex, side, _offset, _label_properties)
         End Sub
 

@@ -1667,7 +1667,7 @@ Namespace Layouts
 
         End Sub
 
-        Protected Overridable Sub _added_post_op_finally(ByVal node As ElectricalOMCommon.Tree.TreeNode)
+        Protected Overrides Sub _added_post_op_finally(ByVal node As ElectricalOMCommon.Tree.TreeNode)
 
             ' Pasted copies are left as they come. _check_for_treatment_following_paste deals with
             ' them.
@@ -1865,7 +1865,7 @@ Namespace Layouts
 
 #Region " Override for layout schedule when _that index becomes a leveled object "
 
-        Protected Overridable Sub _do_layout_for_spare(ByVal _index As Integer)
+        Protected Overrides Sub _do_layout_for_spare(ByVal _index As Integer)
             If NumberOfLevels > 0 Then
                 ' -1 means no spare slot, so nothing moves.
                 If Not _index = -1 Then

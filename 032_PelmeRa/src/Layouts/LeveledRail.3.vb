@@ -263,7 +263,7 @@ Namespace Layouts
 			MyBase._put_into_presentation_mode()
 		End Sub
 
-		Protected Overridable Sub _post_update_spare_label()
+		Protected Overrides Sub _post_update_spare_label()
 			If NumberOfLevels > 0 Then Exit Sub
 			MyBase._post_update_spare_label()
 		End Sub

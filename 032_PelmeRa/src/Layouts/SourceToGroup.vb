@@ -66,7 +66,7 @@ Namespace Layouts
             ' Conductors are redrawn after a regrow only in manual mode.
             If Me.IsManualMode Then Me.RaiseDrawConductor()
         End Sub
-        Public Overridable Overloads Sub _Regrow()
+        Public Overloads Overrides Sub _Regrow()
 
             ' Both handlers are disabled before the regrow and re-enabled only after it, so the
             ' regrow does not trigger an update or layout on every intermediate step.
@@ -206,7 +206,7 @@ OUT:
         ''' <summary>
         ''' A resize here is always followed by a regrow.
         ''' </summary>
-        Protected Overridable Overloads Sub Resize(ByVal u As UInteger, ByVal _container As Container(Of CircuitOM))
+        Protected Overloads Overrides Sub Resize(ByVal u As UInteger, ByVal _container As Container(Of CircuitOM))
             Me.Resize(u)
             Me.Regrow()
         End Sub
@@ -260,7 +260,7 @@ OUT:
         Public Overrides Sub _install_protective_device_gemcreader(node As ElectricalOMCommon.element, index As Integer, Optional lindex As Object = Nothing, Optional ByVal _label_properties As VDFTypes.LabelProperties = Nothing)
             Me._install_protective_device_gemcreader(node, index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
-        Protected Overridable Overloads Sub _remove_protective_device_cpd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
+        Protected Overloads Overrides Sub _remove_protective_device_cpd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As VDFTypes.LabelProperties)
             Me._remove_protective_device_cpd(index, VDFTypes.FeederSide.One, 0, lindex, _label_properties)
         End Sub
 

@@ -48,7 +48,7 @@ Namespace Layouts
             s._resize(number_container, u)
         End Sub
 
-        Protected Overridable Sub _remove_protective_device_cpd(ByVal index As UInteger, ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+        Protected Overrides Sub _remove_protective_device_cpd(ByVal index As UInteger, ByRef lindex As Object, ByRef _label_properties As LabelProperties)
             Dim s = DirectCast(Atoms, ContainerN(Of CircuitOM, ContainerType))
             Dim _container As ContainerType = Nothing
             Dim index_in_group As UInteger

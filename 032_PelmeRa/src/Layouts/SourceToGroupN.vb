@@ -129,7 +129,7 @@ Namespace Layouts
         ''' This method should handle the construction at the LayoutFeeder level. As opposed to FeederLayout this method doesn't automatically move the feeder in the case of an odd substation.
         ''' </summary>
         ''' <remarks>Not to be confused with the  _construct method that controls the whole schematic generation process.</remarks>
-        Public Overridable Sub _Regrow()
+        Public Overrides Sub _Regrow()
             Dim cont As ContainerN(Of CircuitOM, ContainerType) = CType(Atoms, ContainerN(Of CircuitOM, ContainerType))
             ' Each container is regrown with its own Length. Update and RaiseNeedLayout run once,
             ' after all containers are rebuilt.

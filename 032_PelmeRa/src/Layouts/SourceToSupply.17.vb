@@ -59,7 +59,7 @@ Namespace Layouts
                 l = node.CableLabelForSchematic
                 u = CType(node, element).DeviceInSC.SymbolName
                 Dim _inc As Incomer
-                _inc = Incomer.getFromElement(node)
+                _inc = VDFTypes.Incomer.getFromElement(node)
                 _inc.LabelOneOrientationReversed = True
                 _inc._apply_label_one(l, True)
                 _inc._apply_properties_label_one(r)

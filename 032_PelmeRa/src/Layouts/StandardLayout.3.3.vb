@@ -49,7 +49,7 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederO
         End If
     End Sub
 
-    Protected Overridable Function _obtain_lower_modules() As Integer
+    Protected Overrides Function _obtain_lower_modules() As Integer
         ' The triplet list is only a required argument, and its contents are discarded. Only side
         ' One is counted.
         Dim _temp As New List(Of Algo.Triplet)()

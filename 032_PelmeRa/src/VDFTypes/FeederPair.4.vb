@@ -50,7 +50,7 @@ Partial Public Class FeederPair
 			Dim dev As Device
 
 			If side = FeederSide.One Then
-				_l = other_feeder.get_AltDevices(index, _indexes_normalized)
+				_l = other_feeder.AltDevices(index, _indexes_normalized)
 			Else
 				_l = _c._devices_b
 			End If
@@ -86,7 +86,7 @@ Partial Public Class FeederPair
 			_devices._suppress_event = False
 
 			If side = FeederSide.One Then
-				_l = other_feeder.get_AltConductorExtensions(index, _indexes_normalized)
+				_l = other_feeder.AltConductorExtensions(index, _indexes_normalized)
 			Else
 				_l = _c._conductor_extensions_b
 			End If
@@ -113,7 +113,7 @@ Partial Public Class FeederPair
 			End If
 
 			If side = FeederSide.One Then
-				_l = other_feeder.get_AltExternalDevices(index, _indexes_normalized)
+				_l = other_feeder.AltExternalDevices(index, _indexes_normalized)
 			Else
 				_l = _c._external_devices_b
 			End If

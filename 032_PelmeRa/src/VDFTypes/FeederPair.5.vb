@@ -721,7 +721,7 @@ Partial Public Class FeederPair
                             Dim found1 As CircuitOM = CType(_group, ExposedGroupOM)._circuit_extended(CUInt(_aindex))
                             If found1 IsNot Nothing AndAlso found1.Phase = Phase.ph123 Then
                                 Dim allowed_3 As Boolean = False
-                                If TypeOf found1.Internal Is ExtensionBoard AndAlso found1._acting_extension Then
+                                If TypeOf found1.Internal Is ExtensionBoard AndAlso CType(found1, LayoutOM)._acting_extension Then
                                     allowed_3 = False
                                 Else
                                     Dim found2 As CircuitOM = CType(_group, ExposedGroupOM)._circuit_extended(CUInt(_aindex + _number_ways))
