@@ -77,29 +77,6 @@ Friend Module Ui
         Return editor.Controls.OfType(Of NumericUpDown)().OrderBy(Function(n) n.Left).ThenBy(Function(n) n.Top).ToList()
     End Function
 
-    ''' <summary>
-    ''' The program keeps its data under the user's application data folder: point that at a
-    ''' scratch folder once, before the data folders are first used.
-    ''' </summary>
-    Sub UseScratchDataFolder()
-        Static done As Boolean
-        If done Then Return
-        done = True
-        Dim cfg As String = Path.Combine(Path.GetTempPath(), "eeo-tests-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(cfg)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", cfg)
-        WriteCircuitTypes()
-    End Sub
-
-    ' The program's global data loads the circuit and load types when first touched (the
-    ' installer ships them) and shows a modal message without them: empty lists here. Apart from
-    ' UseScratchDataFolder, since Mono may set up the folders' class when it compiles a method using it.
-    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
-    Private Sub WriteCircuitTypes()
-        File.WriteAllText(Directories.Dir.FinalCircuitTypes.ToString() & "FinalCircuitTypes.dat", "<FinalCircuitTypes />")
-        File.WriteAllText(Directories.Dir.FinalCircuitTypes.ToString() & "VALVANIXLoadTypes.dat", "<VALVANIXLoadTypes />")
-    End Sub
-
 End Module
 
 ''' <summary>The main window as the load schedules form reaches it (late bound): its boards.</summary>

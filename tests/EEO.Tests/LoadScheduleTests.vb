@@ -11,7 +11,7 @@ Imports Xunit
 Public Class LoadScheduleTests
 
     Shared Sub New()
-        UseScratchDataFolder()
+        ProgramData.Prepare()
     End Sub
 
     ' The user adds a schedule, names it and lowers March to 80%; OK stores it with the others.

@@ -16,7 +16,7 @@ Imports Xunit
 Partial Public Class PlanTests
 
     Shared Sub New()
-        UseScratchDataFolder()
+        ProgramData.Prepare()
     End Sub
 
     Private Shared Function NewPlan(host As Form, Optional fromOpen As Boolean = False, Optional main As TestMain = Nothing, Optional viewer As Object = Nothing) As PlanDesign

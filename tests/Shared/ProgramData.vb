@@ -8,12 +8,12 @@ Imports ElectricalOMCommon
 ''' Test classes call Prepare from their constructors: Mono may set up a class's shared fields
 ''' when it compiles a method that uses them, before the method runs.
 ''' </summary>
-Friend Module ProgramData
+Partial Friend Module ProgramData
     Private _ready As Boolean
 
     Friend Sub Prepare()
         If _ready Then Return
-        Dim cfg = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "ukforms-tests-" & Guid.NewGuid().ToString("N"))).FullName
+        Dim cfg = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-tests-" & Guid.NewGuid().ToString("N"))).FullName
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", cfg)
         WriteCircuitTypes()
         _ready = True
