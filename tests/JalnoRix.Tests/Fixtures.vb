@@ -7,47 +7,6 @@ Imports ElectricalOMCommon
 ''' </summary>
 Friend Module Ui
 
-    Private ReadOnly _queue As New Concurrent.BlockingCollection(Of Action)
-    Private _thread As Thread
-
-    Sub Run(body As Action)
-        Dim err As Exception = Nothing
-        Using done As New ManualResetEventSlim(False)
-            SyncLock _queue
-                If _thread Is Nothing Then
-                    _thread = New Thread(
-                        Sub()
-                            SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-                            For Each work As Action In _queue.GetConsumingEnumerable()
-                                work()
-                            Next
-                        End Sub) With {.IsBackground = True}
-                    _thread.SetApartmentState(ApartmentState.STA)
-                    _thread.Start()
-                    AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
-                                                                        _queue.CompleteAdding()
-                                                                        _thread.Join(5000)
-                                                                    End Sub
-                End If
-            End SyncLock
-            _queue.Add(
-                Sub()
-                    Try
-                        body()
-                    Catch ex As Exception
-                        err = ex
-                    Finally
-                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                            f.Dispose()
-                        Next
-                        done.Set()
-                    End Try
-                End Sub)
-            done.Wait()
-        End Using
-        If err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(err).Throw()
-    End Sub
-
     ''' <summary>
     ''' Runs the action as the user would with the windows it opens: hands the first shown form of
     ''' type T the action opens to answer, and closes each message box, giving the boxes' texts.
