@@ -281,7 +281,7 @@ Partial Public Class RootContainer
         Const FRAME_AUTOSCALED_TYPES As Integer = (Frame.ScaleWithSchedules Or Frame.ScaleWithLegends Or Frame.ScaleWithTexts Or Frame.ScaleWithBlocks Or Frame.ScaleWithOther)
         Dim ShouldTransform As Func(Of vdFigure, Boolean) =
             Function(fig)
-                With CType(fig, CircuitOM)
+                With New With {._scale_with_frame = Frame.ScaleWithFlagOf(fig)}
                     If ._scale_with_frame Then
                         Return (._scale_with_frame And s)
                     Else

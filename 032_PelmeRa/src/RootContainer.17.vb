@@ -179,7 +179,7 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
             ' itself.
             _new_circuit = CType(CType(_copyfrom.ExtendedTag, LayoutOM).clone_no_children, CircuitOM)
 
-            CType(_new_circuit, ExposedLayoutOM).RemoveAllDevices()
+            CType(_new_circuit, ExposedLayoutOM).RemoveAllDevices(0, _new_circuit.Phase)
             _new_supply.ExtendedTag = _new_circuit
             _new_circuit.TreeNode = _new_supply
         Else

@@ -59,6 +59,7 @@ Partial Public Class RootContainer
         ' built for.
         _SelectionGroupForActions = g
         _SelectionForActions = _selection
+        _SelectionParentForActions = p
         Dim _fun As New List(Of Array)
         Dim can_undo As Boolean = _undo_history.HasUndo
         Dim can_redo As Boolean = _undo_history.HasRedo

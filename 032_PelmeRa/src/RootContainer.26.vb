@@ -144,7 +144,7 @@ Partial Public Class RootContainer
                                         ' Every mouse move stores the world point and repaints at
                                         ' once; the full document redraw waits for the end of the
                                         ' drag.
-                                        _selection_for_calclabel_movement.CalcLabelLocation = _doc.CursorPos(e.Location)
+                                        _selection_for_calclabel_movement.Internal._move_calclabel(_doc.CursorPos(e.Location))
                                         _control.Refresh()
                                     End Sub
         AddHandler _control.MouseMove, _move_description_handler
@@ -153,7 +153,7 @@ Partial Public Class RootContainer
     End Sub
     Protected Sub _put_move_description_handlers(_selection_for_description_movement As CircuitOM)
         _move_description_handler = Sub(sender As Object, e As MouseEventArgs)
-                                        _selection_for_description_movement.Description = _doc.CursorPos(e.Location)
+                                        _selection_for_description_movement.Internal._move_description(_doc.CursorPos(e.Location))
                                         _control.Refresh()
                                     End Sub
         AddHandler _control.MouseMove, _move_description_handler
@@ -233,7 +233,7 @@ Partial Public Class RootContainer
 
     Protected Sub _put_move_planceholder_calclabel_handlers(_selection_for_calclabel_movement As Placeholder)
         _move_description_handler = Sub(sender As Object, e As MouseEventArgs)
-                                        _selection_for_calclabel_movement.CalcLabelLocation = _doc.CursorPos(e.Location)
+                                        _selection_for_calclabel_movement._move_calclabel(_doc.CursorPos(e.Location))
                                         _control.Refresh()
                                     End Sub
         AddHandler _control.MouseMove, _move_description_handler
@@ -267,7 +267,7 @@ Partial Public Class RootContainer
         _performing_move_description_action = True
 
         _move_description_handler = Sub(sender As Object, e As MouseEventArgs)
-                                        _device.CalcLabelLocation = _doc.CursorPos(e.Location)
+                                        _device._move_calclabel(_doc.CursorPos(e.Location))
                                         _control.Refresh()
                                     End Sub
         AddHandler _control.MouseMove, _move_description_handler
@@ -345,7 +345,7 @@ Partial Public Class RootContainer
         Dim grip_selection = CType(_grip_selection_for_label_movement(0), GripSelection)
         If grip_selection.HasFlag(GripSelection.ContactDevice) Then
             _move_label_handler = Sub(sender As Object, e As MouseEventArgs)
-                                      _selection_for_label_movement.ContactDeviceLabelLocation(_grip_selection_for_label_movement(1)) = _doc.CursorPos(e.Location)
+                                      _selection_for_label_movement.MoveContactDeviceLabelAt(_grip_selection_for_label_movement(1), _doc.CursorPos(e.Location))
                                       _control.Refresh()
                                   End Sub
         Else
@@ -361,12 +361,12 @@ Partial Public Class RootContainer
                                       End Sub
             ElseIf grip_selection.HasFlag(GripSelection.PreviousCoupledDevice) Then
                 _move_label_handler = Sub(sender As Object, e As MouseEventArgs)
-                                          _selection_for_label_movement.CoupledDeviceLabelLocationBefore(_grip_selection_for_label_movement(1)) = _doc.CursorPos(e.Location)
+                                          CType(_selection_for_label_movement, SwitchBoardOM).MoveCoupledDeviceLabelBefore(_grip_selection_for_label_movement(1), _doc.CursorPos(e.Location))
                                           _control.Refresh()
                                       End Sub
             ElseIf grip_selection.HasFlag(GripSelection.NextCoupledDevice) Then
                 _move_label_handler = Sub(sender As Object, e As MouseEventArgs)
-                                          _selection_for_label_movement.CoupledDeviceLabelLocationAfter(_grip_selection_for_label_movement(1)) = _doc.CursorPos(e.Location)
+                                          CType(_selection_for_label_movement, SwitchBoardOM).MoveCoupledDeviceLabelAfter(_grip_selection_for_label_movement(1), _doc.CursorPos(e.Location))
                                           _control.Refresh()
                                       End Sub
             Else

@@ -241,12 +241,11 @@ Partial Public Class RootContainer
                 ' and its conductors are then cleared.
                 _to_circuit.Group.PageExistingLayer(_to_circuit, _from_circuit.Layer)
                 _to_circuit.DeleteConductors()
-                Dim disp As New gPoint(_to_circuit.Displacement)
-                ' The new displacement is the source's displacement minus the target's old one.
-                ' For example, source (30,20) and old target (10,5) give (20,15). The copy in disp
-                ' keeps the old value after the property is overwritten.
-                _to_circuit.Displacement = _from_circuit.Displacement
-                _to_circuit.Displacement -= disp
+                Dim disp As New gPoint(_to_circuit.Origin)
+                ' Displacement moves by a vector, so the target is moved by the source's origin
+                ' minus its own old one and lands on the source's place. For example, source
+                ' (30,20) and old target (10,5) give a move of (20,15).
+                _to_circuit.Displacement = _from_circuit.Origin - disp
             Else
                 _remove_layer(_from_circuit)
             End If

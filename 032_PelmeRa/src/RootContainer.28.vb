@@ -73,9 +73,9 @@ Partial Public Class RootContainer
             Dim _db = CType(_dd_tree_node, DistributionBoard)
             Dim _DC = _db.DC
             Dim _type = _db.type
-            ' Keeps only candidates whose nominal current equals the board's DC value, and
-            ' switches whose type matches the board's type. Every entry is cast to GroupOM.
-            _list.RemoveMany(_list.Clone.Where(Function(_group) CType(_group, GroupOM)._nominal_current <> _DC OrElse (CType(_group, GroupOM).type = ElectricalOMCommon.Tree.TreeNode.atype._switch AndAlso CType(_group, SwitchOM).type <> _type)))
+            ' Keeps only candidates of the board's current type (DC or AC), and switchboards
+            ' whose type matches the board's type. Every entry is cast to GroupOM.
+            _list.RemoveMany(_list.Clone.Where(Function(_group) CType(_group, GroupOM)._nominal_current <> _DC OrElse (TypeOf _group Is SwitchBoardOM AndAlso CType(_group, GroupOM)._element_type <> _type)))
         End If
 
 

@@ -802,7 +802,7 @@ Partial Public Class RootContainer
         Dim _downstream As SwitchBoardOM = TryCast(_group, SwitchBoardOM)
         ' The callback casts its argument to SwitchBoardOM, so it throws for any other group.
         Me._supply_selection_dialog.TieWays =
-            Function(_input_tie_way_box As GroupOM) _switchboard_slots(CType(CType(_input_tie_way_box, CircuitOM), SwitchBoardOM))
+            Function(_input_tie_way_box As GroupOM) _tie_ways_to_connect(_downstream, CType(CType(_input_tie_way_box, CircuitOM), SwitchBoardOM))
         Me._supply_selection_dialog.SplitContainer2.SplitterDistance = 400
         Me._supply_selection_dialog.TopMost = True ' bring to foreground
         Me._supply_selection_dialog.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow

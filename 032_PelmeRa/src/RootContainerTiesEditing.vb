@@ -103,7 +103,7 @@ Partial Public Class RootContainer
         Dim _going_disconnected As Boolean = False, _warning As String = ""
         If Not _lost Is Nothing Then
             Dim _b = _lost.ActiveSwitchboard, _slot = TieConnection.SlotOf(_lost)
-            If _slots_but(_b, _slot, Nothing).Any(Function(_x) _is_supply_feed(_b.Supplies(_x) Is Nothing, _x)) Then
+            If _slots_but(_b, _slot, Nothing).Any(Function(_x) _is_supply_feed(_b, _x)) Then
                 _warning = _board_text(_lost) & " is fed from another of its supplies."
             ElseIf _kept_through_ties(_b, _slot) Then
                 _warning = _board_text(_lost) & " is fed through another of its ties (asked)."

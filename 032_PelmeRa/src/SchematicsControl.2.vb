@@ -33,7 +33,9 @@ Partial Public Class SchematicsControl
         ' This call is required by the designer.
         InitializeComponent()
 
-        ' Add any initialization after the InitializeComponent() call.
+        ' The view and property grid are the framed control's.
+        BaseControl = VdFramedControl1.BaseControl
+        PropertyGridView = VdFramedControl1.vdGrid
     End Sub
 
 #Region "MiviTro Events"

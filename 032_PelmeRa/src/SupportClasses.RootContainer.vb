@@ -51,7 +51,10 @@ Partial Public Class RootContainer
         _doc.World2PixelMatrix.TransformPt(_receiver._db_label_location(_index), point)
         Cursor.Position = _schematics_control.PointToScreen(New System.Drawing.Point(point.x, point.y))
         _performing_move_description_action = True
-        _move_description_handler = AddressOf _move_description
+        _move_description_handler = Sub(sender As Object, e As MouseEventArgs)
+                                        _receiver._move_db_label(_index, _doc.CursorPos(e.Location))
+                                        _control.Refresh()
+                                    End Sub
         AddHandler _control.MouseMove, _move_description_handler
         AddHandler _control.KeyDown, _move_description_key_down_lambda()
         AddHandler _control.MouseDown, _move_description_mouse_down_lambda()
@@ -388,7 +391,10 @@ Partial Public Class RootContainer
         _doc.World2PixelMatrix.TransformPt(_board._arc_flash_label_location(), point)
         Cursor.Position = _schematics_control.PointToScreen(New System.Drawing.Point(point.x, point.y))
         _performing_move_description_action = True
-        _move_description_handler = AddressOf _move_description
+        _move_description_handler = Sub(sender As Object, e As MouseEventArgs)
+                                        _board._move_arc_flash_label(_doc.CursorPos(e.Location))
+                                        _control.Refresh()
+                                    End Sub
         AddHandler _control.MouseMove, _move_description_handler
         AddHandler _control.KeyDown, _move_description_key_down_lambda()
         AddHandler _control.MouseDown, _move_description_mouse_down_lambda()
@@ -483,26 +489,10 @@ Partial Public Class RootContainer
                 End If
             Next
             If sort <> BoardInfo.EnumSortingTypeForBoards.None Then
-                ' With zero or one circuit the comparer never runs, so an unsupported sort value
-                ' does not throw here.
+                ' BoardInfoSortContext holds the comparison for each sort type of BoardInfo.
                 If boards_circuits.Count > 1 Then
-                    boards_circuits.Sort(
-                      Function(x, y)
-                          Select Case sort
-                              Case BoardInfo.EnumSortingTypeForBoards.AscendantFromTreeOrder
-                                  ' Negative puts x first. Example: arIndex 3 and 7 give -4, so 3
-                                  ' comes before 7.
-                                  Return x.TreeNode.arIndex - y.TreeNode.arIndex
-                              Case BoardInfo.EnumSortingTypeForBoards.AscendantFromTreeOrderDescription
-                                  Return x.Description.CompareTo(y.Description)
-                              Case BoardInfo.EnumSortingTypeForBoards.AscendantFromTreeOrderDescriptionNumber
-                                  Return x.Description.CompareTo(y.Description)
-                              Case Else
-                                  ' Any other sort value stops the sort with an exception once
-                                  ' there are two or more circuits.
-                                  Throw New Exception
-                          End Select
-                      End Function)
+                    Dim _context As New BoardInfoSortContext(Nothing) With {.SortingType = sort}
+                    boards_circuits.Sort(AddressOf _context.Compare3)
                 End If
                 For Each m In boards_circuits
                     setBoardInfo(boards, m, sources)

@@ -6,7 +6,7 @@ Namespace Groups
     Partial Public MustInherit Class BasicContainer(Of T As {Class, CircuitOM})
         Implements IEnumerable(Of T)
         ' State used across this class's files and declared in none of them.
-        Protected _suppress_event As Boolean
+        Protected Friend _suppress_event As Boolean
 
 
         Protected Sub New() : End Sub

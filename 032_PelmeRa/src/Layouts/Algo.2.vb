@@ -146,7 +146,7 @@ x:
 
                         Dim kx As Box = atom.Internal._bounding_box
 
-                        dx = Primary.RelativePoint(kx) + Secondary.RelativePoint(kx)
+                        dx = Primary.RelativePoint(kx) + Secondary._rel(kx)
 
                         dx += r
 

@@ -112,11 +112,11 @@ Namespace Layouts
                 Next
 
                 ' Stored on the source so the second pass aligns against the same corner.
-                _source(_side) = _lower_left
+                _source.Max(_side) = _lower_left
 
                 For Each _final_circuit In _final_circuits
 
-                    _offset = _alignment(_actual_insert_box(_final_circuit), _source(_side), False)
+                    _offset = _alignment(_actual_insert_box(_final_circuit), _source.Max(_side), False)
 
                     _final_circuit(False) += _offset
 

@@ -54,7 +54,7 @@ Namespace Layouts
                     Dim _db = _circuitsenum.Current
                     Dim sb As SwitchBoardOM = TryCast(_db, SwitchBoardOM)
 
-                    Dim _cumulative = _db.Cumulative
+                    Dim _cumulative = TryCast(_db, LayoutOM)?.Cumulative
                     Dim _groupbox = If(_rootContainer?._row_box_without_tie_sections(_db),
                                        New Box(_db.BoundingBox))
 

@@ -38,7 +38,7 @@ Namespace Layouts
             If Not key Is Nothing Then
                 _check_undo()
                 With key
-                    Dim _side As Algo.Relative = ._supply(Fix(._supply._side(._index)))
+                    Dim _side As Algo.Relative = CType(._supply, Primitives.LayoutOM).Orientation(Fix(._supply._side(._index)))
                     If Me._conductor_padding.ContainsKey(key) Then
                         Dim pad As MiviTro.Geometry.gPoint = _conductor_padding(key)
                         If Not pad Is Nothing Then

@@ -100,7 +100,7 @@ Namespace Layouts
             _supply.AfterModification() 'bubble down to wind up the object
             ' With single tree sources the whole tree view is cleared. With multiple tree sources
             ' the other trees are kept.
-            If Not ElectricalOMCommon.GlobalData.AllowMultiTreeSources Then
+            If Not layout_group.TreeView.AllowMultiTreeSources Then
                 layout_group.TreeView.Nodes.Clear()
             End If
 

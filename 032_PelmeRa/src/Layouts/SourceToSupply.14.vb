@@ -125,7 +125,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
    Dim text As String
    Dim describe As CandidateEvaluator(Of Object, String)
    text = "Lay out by feeding supply: " & If(CType(TreeNode, System.Windows.Forms.TreeNode)?.Text, "?") & " [" & CStr(GetHashCode()) & If(_active_switchboard, " active", " not active") & "] coupled " & CStr(IsCoupled) & ", laid out by " & _trace_circuit_name(_layout_manager?._val) & " (slot " & If(_layout_manager_supply_index Is Nothing, "?", _layout_manager_supply_index._val.ToString()) & "), active supply " & _trace_circuit_name(_active_supply?._val) & " (slot " & If(_active_supply_index Is Nothing, "?", _active_supply_index._val.ToString()) & "), active switchboard [" & If(ActiveSwitchboard IsNot Nothing, ActiveSwitchboard.GetHashCode().ToString(), "none") & "]:"
-   describe = AddressOf AncestorPathCache.Instance2.DescribeCircuit
+   describe = AddressOf New RootContainer.DelegateCache().DescribeCircuit
    text = text & " this board at " & Origin(False).x.ToString("0.#") & "," & Origin(False).y.ToString("0.#") & ", laid out by " & describe(_layout_manager?._val) & ";"
    For slot As Integer = 0 To CInt(_supplies.Length - 1)
     If _supplies.Item(CUInt(slot)) IsNot Nothing Then

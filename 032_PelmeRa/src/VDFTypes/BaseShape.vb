@@ -377,9 +377,10 @@ Namespace VDFTypes
             Return Algo._orientation_from_rotation(CSng(zr))
         End Function
 
-        ''' <summary>True when the shape's own turn agrees with the orientation it was given.</summary>
+        ''' <summary>True when the shape's turn within its outer ECS (set by the caller) shows the absolute orientation it was given.</summary>
         Public Function _x_and_y_direction_correct_from_orientation() As Boolean
-            Return _orientation Is Nothing OrElse _orientation_(ECSMatrix).GetType() Is _orientation.GetType()
+            If _absolute_orientation Is Nothing Then Return True
+            Return _orientation_(If(_outer_ecs Is Nothing, ECSMatrix, ECSMatrix * _outer_ecs)).GetType() Is _absolute_orientation.GetType()
         End Function
 
         Public Overridable Function _has_any_device_out_of_orientation() As Boolean

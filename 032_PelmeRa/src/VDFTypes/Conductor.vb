@@ -34,6 +34,18 @@ Namespace VDFTypes
             MyBase._layout_dependents_figure(_r)
         End Sub
 
+        ''' <summary>
+        ''' The labels go back to where the layout puts them: no hand placement, no turn.
+        ''' </summary>
+        Public Sub _reset_labels()
+            _check_undo()
+            _label_in_manual_mode = False
+            _label_two_manual_mode = False
+            _label_one_turned = False
+            _label_two_turned = False
+            _label_insertion_points()
+        End Sub
+
         Public Overrides Function _grip_selection_type() As GripSelection
             Return GripSelection.Conductor Or MyBase._grip_selection_type()
         End Function

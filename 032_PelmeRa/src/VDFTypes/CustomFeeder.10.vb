@@ -145,13 +145,13 @@ Partial Public Class CustomFeeder
 
         Dim main_as_extension As Boolean = False
 		If TypeOf Me Is ExtensionBoard AndAlso TypeOf ref.TreeNode Is DistributionBoard _
-			AndAlso CType(ref.TreeNode, DistributionBoard).type = Relations.Tree.TreeNodeType.ext Then
+			AndAlso CType(ref.TreeNode, DistributionBoard).IsExtensionConnection Then
 			' Extension boards put their next_way in front of the label. For example, next_way 3
 			' and "5.L1" give "3.5.L1".
 			tag = CType(ref.TreeNode, DistributionBoard).next_way & "."
 			' When an extension hangs off another extension, the phase suffix is dropped unless
 			' the board is split-phase.
-			If Not ref.TreeNode.Parent Is Nothing AndAlso TypeOf ref.TreeNode.Parent Is DistributionBoard AndAlso CType(ref.TreeNode.Parent, DistributionBoard).type = Relations.Tree.TreeNodeType.ext Then
+			If Not ref.TreeNode.Parent Is Nothing AndAlso TypeOf ref.TreeNode.Parent Is DistributionBoard AndAlso CType(ref.TreeNode.Parent, DistributionBoard).IsExtensionConnection Then
 				If CType(ref.TreeNode, DistributionBoard).IsSplitPhase() = False Then
                     IncludePhase = False
                 End If
@@ -301,8 +301,8 @@ Partial Public Class CustomFeeder
 		Dim phase_constant_string As String = Nothing
 		Dim way_number_phase = True
 		If TypeOf Me Is ExtensionBoard AndAlso TypeOf ref.TreeNode Is DistributionBoard _
-			AndAlso CType(ref.TreeNode, DistributionBoard).type = Relations.Tree.TreeNodeType.ext Then
-			If Not ref.TreeNode.Parent Is Nothing AndAlso TypeOf ref.TreeNode.Parent Is DistributionBoard AndAlso CType(ref.TreeNode.Parent, DistributionBoard).type = Relations.Tree.TreeNodeType.ext Then
+			AndAlso CType(ref.TreeNode, DistributionBoard).IsExtensionConnection Then
+			If Not ref.TreeNode.Parent Is Nothing AndAlso TypeOf ref.TreeNode.Parent Is DistributionBoard AndAlso CType(ref.TreeNode.Parent, DistributionBoard).IsExtensionConnection Then
 				If CType(ref.TreeNode, DistributionBoard).IsSplitPhase() = False Then
 					way_number_phase = False
 				End If

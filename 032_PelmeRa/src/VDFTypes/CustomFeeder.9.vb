@@ -44,10 +44,10 @@ Namespace VDFTypes
                         ' corrected number. For example, next_way 3 gives the prefix "3.".
                         DirectCast(ref.TreeNode, DistributionBoard).FixWayNumber()
                         NextWayText = DirectCast(ref.TreeNode, DistributionBoard).next_way & "."
-                        IsNext = DirectCast(ref.TreeNode, DistributionBoard).type = Type.Main
-                        If ref.TreeNode.Parent IsNot Nothing AndAlso TypeOf (ref.TreeNode.Parent) Is DistributionBoard AndAlso DirectCast(ref.TreeNode.Parent, DistributionBoard).type = Type.Main Then
-                            ' The placeholder flag is cleared only when the parent is a Main
-                            ' distribution board.
+                        IsNext = DirectCast(ref.TreeNode, DistributionBoard).type = element.EnumType.SinglePhase
+                        If ref.TreeNode.Parent IsNot Nothing AndAlso TypeOf (ref.TreeNode.Parent) Is DistributionBoard AndAlso DirectCast(ref.TreeNode.Parent, DistributionBoard).type = element.EnumType.SinglePhase Then
+                            ' The placeholder flag (the phase in the way labels) is cleared only
+                            ' when the parent is a single-phase distribution board.
                             IsPlaceholder = False
                         End If
                     End If
@@ -213,7 +213,7 @@ Namespace VDFTypes
             _check_undo()
             RemoveHandler device._Clicked, _device_clicked_lambda()
             RemoveHandler device._Hovered, _device_hovered_lambda()
-            RemoveHandler device.NeedsPreparation, AddressOf OnSecondaryDevicePreparationNeeded
+            RemoveHandler device.NeedsPreparation, AddressOf OnDevicePreparationNeeded
             RemoveHandler device.NeedsBoundingBox, AddressOf _needs_bounding_box_handler
             RemoveHandler device.NeedsOuterECS, AddressOf _device_needs_outer_ecs_handler
         End Sub

@@ -156,7 +156,7 @@ Partial Public Class FeederPair
         RemoveHandler device._Clicked, AddressOf _Device_Clicked_b
         RemoveHandler device._Hovered, AddressOf _Device_Hovered_b
 
-        RemoveHandler device.NeedsPreparation, AddressOf DeviceNeedsPreparationSideBRelay
+        RemoveHandler device.NeedsPreparation, AddressOf DeviceNeedsPreparationSideBHandler
         RemoveHandler device.NeedsBoundingBox, AddressOf _needs_bounding_box_handler
         RemoveHandler device.NeedsOuterECS, AddressOf _device_needs_outer_ecs_handler
 

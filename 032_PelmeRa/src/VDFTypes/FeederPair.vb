@@ -143,7 +143,7 @@ Namespace VDFTypes
             'I want to reset the x or y of the tap point. 
             If [ref](0).Internal._underlying_figure_from_source.VertexList.Count > 1 Then
                 _check_undo()
-                Dim original As gPoint = New gPoint([ref](0).origin)
+                Dim original As gPoint = New gPoint(CType([ref](0).origin, gPoint))
                 Dim _p As gPoint = [ref](0).Internal.StartOnDrawing
 
 

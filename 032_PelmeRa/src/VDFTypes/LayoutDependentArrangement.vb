@@ -236,7 +236,7 @@ Namespace VDFTypes
             Dim comp As ComponentFeeder = _components.Item(index)
             ' _extension is typed Object, so the members used below resolve at run time. A missing
             ' member throws MissingMemberException rather than failing to compile.
-            Dim _extension As Object = comp.D._extension(_dyn_alt)
+            Dim _extension As Object = comp.CumulativeLayout._extension(_dyn_alt)
             _extension.ref = Me
             HookEvents(_extension)
             _extension._set_kind(_kind)

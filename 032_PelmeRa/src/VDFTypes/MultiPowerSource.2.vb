@@ -369,7 +369,7 @@ Namespace VDFTypes
             _internal._reset_connections_external_devices(0)
             Dim _supply_connection As gPoint = _internal.Way(0, 0)
             Dim _dv As gPoint = Me.Way(u, FeederSide.Two) - _supply_connection
-            supply._ReferencePoint += _dv
+            supply.Origin += _dv
         End Sub
         Public Sub _remove_supply(u As UInteger)
         End Sub

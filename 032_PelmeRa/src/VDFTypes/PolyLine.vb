@@ -46,6 +46,14 @@ Namespace VDFTypes
             _special_callback()
         End Sub
         ''' <summary>
+        ''' The label delegates are not stored: a restored polyline gets the ones new polylines and
+        ''' copies have, so it places no labels.
+        ''' </summary>
+        Private Sub _special_callback()
+            _plabel_one_insertion_point = AddressOf _no_op
+            _plabel_two_insertion_point = AddressOf _no_op
+        End Sub
+        ''' <summary>
         ''' Records the ends in drawing coordinates, from the from-source vertexes passed through
         ''' the ECS.
         ''' </summary>
