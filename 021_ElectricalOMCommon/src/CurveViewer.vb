@@ -327,9 +327,10 @@ Partial Public Class CurveViewer
     Public Event TxDamageEditRequested As TxDamageEditRequestedEventHandler
     Public Event TxInrushEditRequested As TxInrushEditRequestedEventHandler
     ''' <summary>
-    ''' Declared Private, so only code in this class can raise it or handle it.
+    ''' Raised when a step of a board's cumulative inrush is to be edited; the study that shows the
+    ''' chart handles it.
     ''' </summary>
-    Private Event CumulativeInrushEditRequested As CumulativeInrushEditRequestedEventHandler
+    Public Event CumulativeInrushEditRequested As CumulativeInrushEditRequestedEventHandler
     Public CumulativeInrushSource As Tree.TreeNode
     Public ReadOnly CumulativeInrushStepOf As New Dictionary(Of TimeAmparesCurve, Integer)
     Public TxInrushSource As db

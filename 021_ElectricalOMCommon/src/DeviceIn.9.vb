@@ -818,6 +818,9 @@ Partial Public Class DeviceIn
             S2T
             Rating
             Iu
+            ClCr
+            I2t
+            Protection
         End Enum
         Public Enum SettingValueTypes
             Multiplier

@@ -1274,7 +1274,7 @@ sk1:
 
     End Function
 
-    Friend Function getMethodDescriptionByMethodCode(ByVal code As String) As Hashtable
+    Public Function getMethodDescriptionByMethodCode(ByVal code As String) As Hashtable
         ' Codes containing "/" are normalized first, because the lookup goes through
         ' methods(code)("info_code") into methods_descriptions.
         If code.Contains("/") Then

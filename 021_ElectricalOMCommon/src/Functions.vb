@@ -546,6 +546,7 @@ Public Module Functions
         SingleCore_Split_Concentric = 40
         Armour_and_integral_and_separate = 41
         Multi_Integral_Separate = 42
+        ET_SEPARATE_PVC = 43
     End Enum
 
     Public Function ImageToString(path As String) As String

@@ -281,6 +281,7 @@ Public Class GlobalData
         Disconnection
         Withstand
         ArcFlash
+        CPD_RELAY
     End Enum
 
     Public Enum EnumCurveBasis
@@ -355,6 +356,12 @@ Public Class GlobalData
         _IEC60364
         _NEC_USA            ' National Electrical Code USA
         _18th2026
+        UK
+        EU_Ger_EA
+        Custom
+        ASNZS3000
+        ABNT_NBR5410
+        CEI_0_21
     End Enum
 
     Public Enum EnumLocalReg

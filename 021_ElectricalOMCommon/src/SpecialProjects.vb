@@ -672,6 +672,7 @@ Public Class PremisesSettings
         MultipleDomestic
         DwellingHouse
         SingleDomestic
+        ASNZS3000
     End Enum
     Public Enum EnumTouchVoltage
         TV_50
@@ -797,6 +798,8 @@ Public Class PremisesSettings
             Case EnumPremisesType.MultipleDomestic
                 If lang = "_en" Then Return "Multiple domestic (block of living units)"
                 Return "Πολλαπλή οικιακή (συγκρότημα κατοικιών)"
+            Case EnumPremisesType.ASNZS3000
+                Return "AS/NZS 3000 installation"
             Case Else
                 If lang = "_en" Then Return "Other Electrical installation"
                 Return "Άλλη Εγκατάσταση"

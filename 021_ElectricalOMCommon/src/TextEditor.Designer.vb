@@ -96,9 +96,9 @@ Partial Class TextEditor
     End Sub
 
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
-    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Public WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripButtonReselect As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripLabelHeight As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Public WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents NumericUpDownHeight As System.Windows.Forms.NumericUpDown
 End Class

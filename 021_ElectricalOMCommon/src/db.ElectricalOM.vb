@@ -47,4 +47,74 @@ Partial Public Class db
         result.Add("Spare_capacity_per", If(phase_ways = 0, "0", CStr(Math.Round(100 * empty_ways / phase_ways))))
         Return result
     End Function
+
+    ''' <summary>The change of the board's voltage drop found by a calculation pass; each pass starts it at Nothing.</summary>
+    Public VoltDropChange As Double?
+
+    ''' <summary>
+    ''' Set on a board changed from three phase to single phase (cleared by any other change of its type):
+    ''' when the board is copied, each of its ways gives three.
+    ''' </summary>
+    Public Property ways_factor As Boolean
+        Get
+            Return _ways_factor
+        End Get
+        Set(value As Boolean)
+            _ways_factor = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The load-density totals of the board's spaces, as text rounded to 2 places: 0 amps, 1 kW,
+    ''' 2 kVA, 3 kVAr, 4 power factor, 5 the area of the W/m² spaces (m²) and 6 their load density
+    ''' (W/m²). A board without spaces gives zeros.
+    ''' </summary>
+    Public Function getDensityTotals() As List(Of String)
+        Dim w, vAr, amps, area, areaW As Double
+        If SpaceRows IsNot Nothing Then
+            For Each r As SpaceRow In SpaceRows
+                If r.pf <= 0 Then Continue For
+                w += r.W
+                vAr += r.VAr
+                amps += r.A
+                If r.DensityMethod = SpaceRow.EnumDensityMethod.WattPerM2 Then
+                    area += r.AreaOrUnits
+                    areaW += r.W
+                End If
+            Next
+        End If
+        Dim va As Double = Math.Sqrt(w * w + vAr * vAr)
+        Return New List(Of String) From {
+            CStr(Math.Round(amps, 2)), CStr(Math.Round(w / 1000, 2)), CStr(Math.Round(va / 1000, 2)),
+            CStr(Math.Round(vAr / 1000, 2)), CStr(Math.Round(If(va > 0, w / va, 1), 2)),
+            CStr(Math.Round(area, 2)), CStr(Math.Round(If(area > 0, areaW / area, 0), 2))}
+    End Function
+
+    ''' <summary>
+    ''' For a main panel whose overload protection is at the end point: True when it feeds a single
+    ''' way at its own voltage and AC/DC kind that has a protective device (its own, or the
+    ''' incomer of a board). endPointElement is that way and endPointValue its effective rating,
+    ''' as the main incomer's overload rule in getInnEffective takes it.
+    ''' </summary>
+    Public Function CheckOverloadAtEndPointForMainPanel(ByRef endPointValue As Double, ByRef endPointElement As element) As Boolean
+        endPointElement = Nothing
+        If Not OverloadAtEndPoint OrElse Nodes.Count <> 1 Then Return False
+        Dim child = TryCast(Nodes(0), element)
+        If child Is Nothing OrElse child.VoltsPhase <> VoltsPhase OrElse child.DC <> DC Then Return False
+        Dim childDb = TryCast(child, db)
+        If Not child.useCPD AndAlso Not (childDb IsNot Nothing AndAlso childDb.useIncomerSC) Then Return False
+        Dim voltStep As Double = VoltageStepForFaultLevel
+        endPointValue = child.getInnEffective(child.Inn, Me, voltStep)
+        If endPointValue <= 0 Then Return False
+        endPointElement = child
+        Return True
+    End Function
+    ''' <summary>
+    ''' True for the boards whose load is summed from their circuits, so a diversity factor
+    ''' (DF_L1..DF_L3) applies: the same boards as AllowSpaces (plain boards and switchboards of
+    ''' kind "0", not busbar trunking or split boards).
+    ''' </summary>
+    Public Function AllowDiversity() As Boolean
+        Return AllowSpaces()
+    End Function
 End Class

@@ -31,6 +31,8 @@ Partial Public Class element
         enclosed
         spaced
         touching
+        s120_2
+        s200_2
     End Enum
 
     Public Enum EnumCableDisplayShceme
@@ -65,6 +67,7 @@ Partial Public Class element
         Spare
         Space
         Empty
+        Panel
     End Enum
     Public Enum EnumStreetLigtingCircuitType
         None

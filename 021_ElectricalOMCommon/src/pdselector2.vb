@@ -93,10 +93,10 @@ Partial Public Class pdselector2
     Friend WithEvents PictureBox17 As System.Windows.Forms.PictureBox
     Friend WithEvents CheckBoxRelay As System.Windows.Forms.CheckBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents NumericUpDownParallelProtection As System.Windows.Forms.NumericUpDown
+    Public WithEvents NumericUpDownParallelProtection As System.Windows.Forms.NumericUpDown
     Friend WithEvents PanelParallelProtection As System.Windows.Forms.Panel
     Friend WithEvents LabelParallelDerating As System.Windows.Forms.Label
-    Friend WithEvents NumericUpDownParallelDerating As System.Windows.Forms.NumericUpDown
+    Public WithEvents NumericUpDownParallelDerating As System.Windows.Forms.NumericUpDown
     Friend WithEvents PictureBoxParallel As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBoxWylex As System.Windows.Forms.PictureBox
     Friend WithEvents PictureBoxHavells As System.Windows.Forms.PictureBox

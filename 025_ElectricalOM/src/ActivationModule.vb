@@ -557,7 +557,7 @@ Module ActivationModule
 
         'loading the public key for authentication
         'To avoid hackers changing the key in the xml file
-        If (Not public_key.public_key.Contains(rsa.ToXmlString(False))) Then
+        If (Not public_key.get_public_key().Contains(rsa.ToXmlString(False))) Then
             If (lang = "_en") Then
                 MessageBox.Show("Error in license[1]", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else

@@ -93,7 +93,7 @@ Public Class ArcFlashIEEE2002
         arc1.G = TextBoxExG.Text
         arc1.ReducedIa = CheckBoxReducedIa.Checked
 
-        TextBoxExIa.Text = Math.Round(arc1.Ia_arcing_current(), 2)
+        TextBoxExIa.Text = Math.Round(arc1.Ia_arcing_current(False), 2)
         TextBoxExCB.Text = Math.Round(arc1.Flash_Protection_Boundary())
         TextBoxExMinIa.Text = Math.Round(arc1.Min_Ia_arcing_current(), 2)
         Dim level As String = ""

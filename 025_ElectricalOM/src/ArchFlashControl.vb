@@ -938,7 +938,7 @@ Public Class ArchFlashControl
 
         Dim gr As Graphics = Graphics.FromImage(image2)
 
-        prt.RenderToGraphics(gr)
+        prt.DrawToGraphics(gr, New Rectangle(0, 0, CInt(pwidth), CInt(pheight)), 25.4F)
 
         gr.Dispose()
 

@@ -457,7 +457,7 @@ Public Class CableDescriptions
         ' Redraw and layout stay off for the whole board loop. The returned Guids are needed to
         ' turn them back on.
         Dim ptr2 As Guid = _main._schematics_control._ptr_root.DisableLayout()
-        For Each x As PelmeRa.RootContainer.BoardInfo In _main._schematics_control._ptr_root.getAllBoards(_main.MultiThreadDbs, PelmeRa.RootContainer.BoardInfo.EnumSortingTypeForBoards.SortByCustomerIndex, Nothing, False)
+        For Each x As PelmeRa.RootContainer.BoardInfo In _main._schematics_control._ptr_root.getAllBoards(_main.MultiThreadDbs, PelmeRa.RootContainer.BoardInfo.EnumSortingTypeForBoards.None, Nothing, False)
             If Not x.DB Is Nothing Then
                 DirectCast(x.DB, element).RefreshCableShortDescription()
                 DirectCast(x.Group, PelmeRa.Primitives.CircuitOM).CableSymbolization(False, True)

@@ -4,7 +4,7 @@ Partial Public Class CablesScheduleDwg
 #Region "PlanDesign Cable Schedule Replace"
     ''' <summary>
     ''' Rebuilds the schedule for ref and swaps it in on the plan's active layer. It replaces either
-    ''' a schedule figure whose DrawingId equals ref, or loose figures tagged with an XProperty
+    ''' a schedule figure whose Source equals ref, or loose figures tagged with an XProperty
     ''' "ref" equal to ref.
     ''' </summary>
     Private Sub _replace_in_plan(ByVal ref As String)
@@ -20,7 +20,7 @@ Partial Public Class CablesScheduleDwg
             .OfType(Of CustomVDFObjects.Schematic.SchematicContentFigure) _
             .Where(Function(c) c.Layer Is _lay) _
             .ToList() _
-            .FirstOrDefault(Function(sc) sc.DrawingId = ref)
+            .FirstOrDefault(Function(sc) sc.Source = ref)
         Dim _foundobj As New List(Of MiviTro.Professional.vdPrimaries.vdFigure)
         ' This fallback runs only when no schedule figure matched. It collects non-deleted,
         ' non-schedule figures on the same layer whose "ref" tag equals ref.
@@ -69,7 +69,7 @@ Partial Public Class CablesScheduleDwg
         _doc.UndoHistory.StoreUndoGroup(True, "Replace cable schedule")
         Try
             If (targetSchedule IsNot Nothing) Then
-                _plan.PlacePlanContent(ObjectsToPlace, "PlanSchedule", Nothing, targetSchedule, targetSchedule.Layer)
+                _plan.PlacePlanContent(ObjectsToPlace, "PlanSchedule", Nothing, targetSchedule, targetSchedule.Layer, 1, Nothing, False)
             Else
                 Dim _oldBox As New MiviTro.Geometry.Box
                 For Each fig In _foundobj
@@ -92,7 +92,7 @@ Partial Public Class CablesScheduleDwg
                 ' The new content is anchored at the old set's upper-left corner.
                 _plan.PlacePlanContent(ObjectsToPlace, "PlanSchedule", ref,
                                             Nothing, _lay,
-                                       _factor, New MiviTro.Geometry.gPoint(_oldBox.UpperLeft))
+                                       _factor, New MiviTro.Geometry.gPoint(_oldBox.UpperLeft), False)
             End If
         Finally
             _doc.UndoHistory.StoreUndoGroup(False, "Replace cable schedule")
@@ -434,7 +434,7 @@ Partial Public Class CablesScheduleDwg
         ' UnderInit marks that the list and combo contents are still being filled.
         UnderInit = True
         ' Boards come back in tree order, and that order is kept in the combo.
-        AllDBs = _main._schematics_control._ptr_root.getAllBoards(_main.MultiThreadDbs, PelmeRa.RootContainer.BoardInfo.EnumSortingTypeForBoards.Tree)
+        AllDBs = _main._schematics_control._ptr_root.getAllBoards(_main.MultiThreadDbs, PelmeRa.RootContainer.BoardInfo.EnumSortingTypeForBoards.TreeLevel)
         Dim indsel As Integer = 0
         ToolStripComboBoxMode.SelectedIndex = 0
         ComboBoxPanels.Items.Add("All Distribution Circuits")

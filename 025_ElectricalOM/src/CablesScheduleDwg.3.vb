@@ -89,7 +89,7 @@ Partial Public Class CablesScheduleDwg
             Else
                 Return ""
             End If
-        ElseIf column = EnumCableScheduleColumn.[Ref] Then
+        ElseIf column = EnumCableScheduleColumn.DrawingRef Then
             If suppl.usemeterTails2 Then
                 If suppl.CableSelectionMeterTail Is Nothing Then
                     Return ""

@@ -38,7 +38,7 @@ Partial Public Class CablesScheduleDwg
 
             Return db.PremisesSettings.PremisesTypeDescription
 
-        ElseIf i = EnumPanelDetails.Name Then
+        ElseIf i = EnumPanelDetails.Type Then
 
             Return db.kind_description
 

@@ -137,13 +137,7 @@ Partial Public Class CablesScheduleDwg
     End Sub
 
     Private Sub ActiveDoc_OnDrawAfter(sender As Object, render As vdRender) Handles ActiveDoc.OnDrawAfter
-        If render.Display = MiviTro.Render.vdRender.DisplayMode.RenderWireFrame Or
-           render.Display = MiviTro.Render.vdRender.DisplayMode.Render3DWireFrame Or
-           render.Display = MiviTro.Render.vdRender.DisplayMode.SmoothShade Or
-           render.Display = MiviTro.Render.vdRender.DisplayMode.RenderWireFrame Or
-           render.Display = MiviTro.Render.vdRender.DisplayMode.Render3DWireFrame Or
-           render.Display = MiviTro.Render.vdRender.DisplayMode.FlatShade Or
-           render.Display = MiviTro.Render.vdRender.DisplayMode.GouraudShade Then
+        If render.Display = MiviTro.Render.vdRender.DisplayMode.SCREEN OrElse render.IsPrinting Then
 
             If main.Reportview1.watermark IsNot Nothing AndAlso main.Reportview1.watermark.Length > 0 Then
 

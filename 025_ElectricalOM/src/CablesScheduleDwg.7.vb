@@ -516,12 +516,12 @@ Partial Public Class CablesScheduleDwg
                     For Each template_ As XElement In xelement_is_deleted.Elements
                         If template_.Name.LocalName = "Tc" Then
                             For Each item As XElement In template_.Elements
-                                CheckedListBox1.Items.Add(getStringFromCableScheduleColumn(item.Attribute("item").Value), item.Attribute("use").Value)
+                                CheckedListBox1.Items.Add(getStringFromCableScheduleColumn(item.Attribute("item").Value), CBool(item.Attribute("use").Value))
                             Next
                         ElseIf template_.Name.LocalName = "Tp" Then
                             tph_value = template_.Attribute("use").Value
                             For Each item As XElement In template_.Elements
-                                CheckedListBox2.Items.Add(getStringFromPanelDetail(item.Attribute("item").Value), item.Attribute("use").Value)
+                                CheckedListBox2.Items.Add(getStringFromPanelDetail(item.Attribute("item").Value), CBool(item.Attribute("use").Value))
                             Next
                         ElseIf template_.Name.LocalName = "Tb" Then
 

@@ -326,11 +326,11 @@ Partial Public Class CircuitDetailsDataGrids
                                             CB_element.ASNZSLoadTypeID = OtherKindID
                                             Dim extras = CB_element.ASNZSExtraPoints
                                             If extras IsNot Nothing Then
-                                                If extras.Any(Function(s) s.LoadRelated) Then
-                                                    ' Load-related extra points are dropped with the old
-                                                    ' load type. An empty remainder is stored as Nothing
+                                                If extras.Any(Function(s) s.ID = OtherKindID) Then
+                                                    ' An extra point of the newly selected load type is dropped, as the
+                                                    ' editor saves none for the selected type. An empty remainder is stored as Nothing
                                                     ' rather than an empty array.
-                                                    Dim remaining = extras.Where(Function(s) Not s.LoadRelated).ToArray
+                                                    Dim remaining = extras.Where(Function(s) s.ID <> OtherKindID).ToArray
                                                     CB_element.ASNZSExtraPoints = If(remaining.Length = 0, Nothing, remaining)
                                                 End If
                                             End If

@@ -47,7 +47,7 @@ Partial Public Class CircuitDetailsDataGrids
                 Dim NewUndo As Integer = _main.BeginUndo("Circuit voltage drop edit", True)
                 For Each row As DataGridViewRow In dgv.SelectedRows
                     If row.Index >= 0 Then
-                        Dim _element = getElementFromRow(row.Index, dgv)
+                        Dim _element As Object = getElementFromRow(row.Index, dgv)
                         If _element IsNot Nothing Then
                             PDimportFunctions.SetWaitFormText("Applying:" & _element.Description)
 
@@ -177,7 +177,7 @@ Partial Public Class CircuitDetailsDataGrids
                 Dim NewUndo As Integer = _main.BeginUndo("Protective device details", True)
                 For Each row As DataGridViewRow In dgv.SelectedRows
                     If row.Index >= 0 Then
-                        Dim _element = getElementFromRow(row.Index, dgv)
+                        Dim _element As Object = getElementFromRow(row.Index, dgv)
                         If _element IsNot Nothing Then
                             PDimportFunctions.SetWaitFormText("Applying:" & _element.Description)
 

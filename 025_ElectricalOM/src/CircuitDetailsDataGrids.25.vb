@@ -365,7 +365,7 @@ Partial Public Class CircuitDetailsDataGrids
     ''' below falls through to False.
     ''' </summary>
     Public Function FilterSelectSimilar(ByVal f As EnumFilterSelectSimilarType, selected As element, ByVal compareto As element, Optional data As Object = Nothing) As Boolean
-        If f = EnumFilterSelectSimilarType.DetailsKind Then
+        If f = EnumFilterSelectSimilarType.kind Then
             If TypeOf (selected) Is db AndAlso TypeOf (compareto) Is db Then
                 Dim bothAreDB As Boolean = selected.kind = compareto.kind AndAlso DirectCast(selected, db).isSwitchboard = DirectCast(compareto, db).isSwitchboard AndAlso DirectCast(selected, db).isSplitDB = DirectCast(compareto, db).isSplitDB
                 bothAreDB = bothAreDB AndAlso DirectCast(selected, db).StreetLight = DirectCast(compareto, db).StreetLight AndAlso

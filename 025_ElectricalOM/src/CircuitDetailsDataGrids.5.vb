@@ -141,7 +141,7 @@ Partial Public Class CircuitDetailsDataGrids
         Dim lst As New List(Of ElectricalOMCommon.Tree.TreeNode)
         ' Only whole selected rows count. Cells selected without their row give no targets.
         For Each dgr As System.Windows.Forms.DataGridViewRow In Me.DataGridViewLoad.SelectedRows
-            Dim el = getElementFromRow(dgr.Index, Me.DataGridViewLoad)
+            Dim el As Object = getElementFromRow(dgr.Index, Me.DataGridViewLoad)
             If el Is Nothing OrElse TypeOf el Is ElectricalOMCommon.spare Then Continue For
             If Not TypeOf el Is ElectricalOMCommon.element Then Continue For
             ' Several selected rows can map to the same element, so each element is collected only
@@ -190,22 +190,10 @@ Partial Public Class CircuitDetailsDataGrids
                         ' A status id of zero or below means no status. Clearing the status also
                         ' wipes the comment, while setting a status leaves the comment as it is.
                         Dim wasCleared = (statusId <= 0)
-                        Dim cl = progress_bar.displayloadingform(1, targets.Count)
-                        ' List-change notifications are suppressed during the bulk update and
-                        ' turned back on after the loop.
-                        mainform._circuitFiles.dmTree.RaiseListChangedEvents = False
-                        For q = 0 To targets.Count - 1
-                            Dim el = targets(q)
-                            el._StatusId = statusId
-                            If wasCleared Then el._StatusComment = ""
-                            ' Advances the progress form by one step per element.
-                            Threading.Interlocked.Increment(cl.curVal)
-                        Next
-                        mainform._circuitFiles.dmTree.RaiseListChangedEvents = True
-                        cl.closeform()
-
-                        ' The grid is refilled so the status cells and colours show the new ids.
-                        Me._main.fillgrid(Me._main.getCircuits(Me._main.getFileCircuit), tofile:=True)
+                        ' main sets the status on every target in one undo step and refreshes
+                        ' the tree, the editors and this grid.
+                        Me._main.SetElementStatus(statusId, targets)
+                        If wasCleared Then Me._main.SetElementStatusCommentText("", targets)
                     End Sub
 
         'The "undefined" entry (statusId <= 0) clears the status.

@@ -112,7 +112,7 @@ Public Class ContainmentElementEditor
             _el.Circuit = el
             TextBoxCircuit.Text = el.DescriptionWithPrefix
             TextBoxSuppliedFrom.Text = el.getPatentDBFrefix()
-            Dim cbl As ElectricalOMCommon.CableProperties = ElectricalOMCommon.Electrical2OMeditionFunctions.getCable(el.CableActualCode)
+            Dim cbl As Hashtable = ElectricalOMCommon.Electrical2OMeditionFunctions.getCable(el.CableActualCode)
             ' This fires the name handler, which renames the element and its tree node.
             TextBoxName.Text = el.GetDescriptionWithParent(False)
             TextBoxParallelRuns.Text = If(el.useParallelCables, el.ParallelCables, 1)

@@ -213,12 +213,12 @@ Public Class ContainmentMan
                         Dim StartYr As Double = StartY
 
                         TotWeight += CE.getTotalWeight(CC)
-                        If CE.Type = ContainmentElement.EnumContainmentElementType.CableTray OrElse CE.Type = ContainmentElement.EnumContainmentElementType.Conduit OrElse CE.Type = ContainmentElement.EnumContainmentElementType.Stanchion Then
+                        If CE.Type = ContainmentElement.EnumContainmentElementType.Circuit OrElse CE.Type = ContainmentElement.EnumContainmentElementType.Cable OrElse CE.Type = ContainmentElement.EnumContainmentElementType.Services Then
                             ' The gap before a tray, conduit or stanchion depends on the previous
                             ' element. There is no gap for the first element or after a riser. 2De
                             ' spacing takes priority over 1De, which takes priority over a fully
                             ' loaded arrangement.
-                            If x > 0 AndAlso CC.Elements(x - 1).Type <> ContainmentElement.EnumContainmentElementType.Riser AndAlso (CC.Elements(x - 1).EffectiveSpaced2De OrElse CE.Spaced2De) Then
+                            If x > 0 AndAlso CC.Elements(x - 1).Type <> ContainmentElement.EnumContainmentElementType.FixedBarrier AndAlso (CC.Elements(x - 1).EffectiveSpaced2De OrElse CE.Spaced2De) Then
                                 ' When both sides are spaced and allowed to share, there is one
                                 ' gap of twice the larger diameter: 20 mm and 30 mm cables give 60
                                 ' mm. Otherwise the gap comes from whichever side is spaced.
@@ -237,7 +237,7 @@ Public Class ContainmentMan
                                         MinFillWidth += 2 * CE.CableDiameter
                                     End If
                                 End If
-                            ElseIf x > 0 AndAlso CC.Elements(x - 1).Type <> ContainmentElement.EnumContainmentElementType.Riser AndAlso (CC.Elements(x - 1).EffectiveSpaced1De OrElse CE.Spaced1De) Then
+                            ElseIf x > 0 AndAlso CC.Elements(x - 1).Type <> ContainmentElement.EnumContainmentElementType.FixedBarrier AndAlso (CC.Elements(x - 1).EffectiveSpaced1De OrElse CE.Spaced1De) Then
                                 If CC.Elements(x - 1).EffectiveSpaced1De AndAlso CE.Spaced1De Then
                                     StartX += 1 * Math.Max(CC.Elements(x - 1).CableDiameter, CE.CableDiameter)
                                     MinFillWidth += 1 * Math.Max(CC.Elements(x - 1).CableDiameter, CE.CableDiameter)
@@ -250,16 +250,16 @@ Public Class ContainmentMan
                                         MinFillWidth += 1 * CE.CableDiameter
                                     End If
                                 End If
-                            ElseIf x > 0 AndAlso CC.Elements(x - 1).Type <> ContainmentElement.EnumContainmentElementType.Riser Then
-                                If CC.Elements(x - 1).EffectiveCoresArrangment = ContainmentElement.EnumCoresArrangment.FullyLoaded OrElse CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.FullyLoaded Then
-                                    If CC.Elements(x - 1).EffectiveCoresArrangment = ContainmentElement.EnumCoresArrangment.FullyLoaded AndAlso CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.FullyLoaded Then
+                            ElseIf x > 0 AndAlso CC.Elements(x - 1).Type <> ContainmentElement.EnumContainmentElementType.FixedBarrier Then
+                                If CC.Elements(x - 1).EffectiveCoresArrangment = ContainmentElement.EnumCoresArrangment.SingleCoreFlatSpaced OrElse CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.SingleCoreFlatSpaced Then
+                                    If CC.Elements(x - 1).EffectiveCoresArrangment = ContainmentElement.EnumCoresArrangment.SingleCoreFlatSpaced AndAlso CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.SingleCoreFlatSpaced Then
                                         StartX += Math.Max(CC.Elements(x - 1).CableDiameter, CE.CableDiameter)
                                         MinFillWidth += Math.Max(CC.Elements(x - 1).CableDiameter, CE.CableDiameter)
                                     Else
-                                        If CC.Elements(x - 1).EffectiveCoresArrangment = ContainmentElement.EnumCoresArrangment.FullyLoaded Then
+                                        If CC.Elements(x - 1).EffectiveCoresArrangment = ContainmentElement.EnumCoresArrangment.SingleCoreFlatSpaced Then
                                             StartX += CC.Elements(x - 1).CableDiameter
                                             MinFillWidth += CC.Elements(x - 1).CableDiameter
-                                        ElseIf CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.FullyLoaded Then
+                                        ElseIf CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.SingleCoreFlatSpaced Then
                                             StartX += CE.CableDiameter
                                             MinFillWidth += CE.CableDiameter
                                         End If
@@ -279,7 +279,7 @@ Public Class ContainmentMan
                                         StartX += 1 * CE.CableDiameter
                                         MinFillWidth += 1 * CE.CableDiameter
                                     End If
-                                ElseIf z > 0 AndAlso CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.FullyLoaded Then
+                                ElseIf z > 0 AndAlso CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.SingleCoreFlatSpaced Then
                                     If CE.NoOfCables > 0 Then
                                         StartX += CE.CableDiameter
                                         MinFillWidth += CE.CableDiameter
@@ -293,7 +293,7 @@ Public Class ContainmentMan
                                     ' With D = 20 in the first section, cables 1 and 2 centre at x
                                     ' 10 and 30, cable 3 at x 20 with its bottom at 17.5, and
                                     ' cable 4 returns to the base row at x 50.
-                                    If i + 1 < CE.NoOfCables AndAlso (i + 1) Mod 2 = 0 AndAlso CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.Staggered Then
+                                    If i + 1 < CE.NoOfCables AndAlso (i + 1) Mod 2 = 0 AndAlso CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.SingleCoreTrefoil Then
                                         StartYr = CE.CableDiameter - CE.CableDiameter / 8 + StartY
                                         StartX -= CE.CableDiameter / 2
                                     Else
@@ -327,7 +327,7 @@ Public Class ContainmentMan
                                     End If
                                     ' Fully loaded cables are drawn one diameter apart. The gap
                                     ' after every cable but the last counts as empty width.
-                                    If CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.FullyLoaded AndAlso CE.NoOfCables > 0 AndAlso i < CE.NoOfCables - 1 Then
+                                    If CE.CoresArrangment = ContainmentElement.EnumCoresArrangment.SingleCoreFlatSpaced AndAlso CE.NoOfCables > 0 AndAlso i < CE.NoOfCables - 1 Then
                                         StartX += CE.CableDiameter
                                         MinFillWidth += CE.CableDiameter
                                     End If
@@ -338,7 +338,7 @@ Public Class ContainmentMan
                                     MaxSectionHeight = Math.Max(MaxSectionHeight, Math.Max(StartYr + CE.CableDiameter, CE.CableDiameter))
                                 Next
                             Next
-                        ElseIf CE.Type = ContainmentElement.EnumContainmentElementType.Riser Then
+                        ElseIf CE.Type = ContainmentElement.EnumContainmentElementType.FixedBarrier Then
                             ' A riser takes one diameter of width, with its vertical line in the
                             ' middle. Its height and label position are set after the section
                             ' height is known.
@@ -560,7 +560,7 @@ Public Class ContainmentMan
             cse.NoOfCables = 1
             ' A new element has one run and one cable of diameter 27, of cable tray type.
             cse.CableDiameter = 27
-            cse.Type = ContainmentElement.EnumContainmentElementType.CableTray
+            cse.Type = ContainmentElement.EnumContainmentElementType.Cable
             cse.ID = Functions.getGUID(False)
             cc.Elements.Add(cse)
             Dim t2 As New TreeNode("[" & cse.Code & "] " & cse.Name)

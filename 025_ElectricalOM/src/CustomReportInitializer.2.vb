@@ -28,7 +28,7 @@ Partial Module CustomReportInitializer
                 Dim tt = element.type
                 Dim FormuledipyhoForStarDeltaMotors As Boolean = False
                 If element.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Motor Then
-                    If tt = 3 And element.TypeElement.ThreePhaseSetting = FinalCircuitType.EnumThreePhaseSettings.OnePhaseInput Then tt = 2
+                    If tt = 3 And element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.OnePhaseInput Then tt = 2
                     ' Flags a star-delta motor in position 0. Its multi-core length is then
                     ' doubled below.
                     If element.type = 3 And element.TypeElement.IsMotor = True And element.MotorType = "Star Delta" And element.MotorStarDeltaPosition = 0 Then FormuledipyhoForStarDeltaMotors = True
@@ -47,7 +47,7 @@ Partial Module CustomReportInitializer
                     ' other circuits the setting comes from TypeElement and 0 is passed instead.
                     ' CInt throws if the text before the first "/" of install_method_code is not
                     ' numeric.
-                    Numbers = Electrical2OMeditionFunctions.getNumberOfCablesForConduit(element.useParallelCables, element.ParallelCables, element.UseChangedNeutral, 1, element.CPC_Installation, element.type, element.cable_core, element.CableActualCode, FinalCircuitType.EnumThreePhaseSettings.Unknown, element.Name, CInt(element.install_method_code.Split("/")(0)), FormuledipyhoForStarDeltaMotors, element.PhaseType, cpcDefault, element.EC, 1, CBool(Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("vfd_cable") OrElse Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("mining_cable_4c")), If(element._ductsConfig <> 0, element._ducts, 0))
+                    Numbers = Electrical2OMeditionFunctions.getNumberOfCablesForConduit(element.useParallelCables, element.ParallelCables, element.UseChangedNeutral, 1, element.CPC_Installation, element.type, element.cable_core, element.CableActualCode, Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Unknown, element.Name, CInt(element.install_method_code.Split("/")(0)), FormuledipyhoForStarDeltaMotors, CType(element, db).PhaseType, cpcDefault, element.EC, 1, CBool(Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("vfd_cable") OrElse Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("mining_cable_4c")), If(element._ductsConfig <> 0, element._ducts, 0))
                     If element.UseChangedNeutral Then
                         parallelNeutrals = element.ParallelNeutral
                     End If

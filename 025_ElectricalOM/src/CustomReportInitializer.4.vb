@@ -27,7 +27,7 @@ Partial Module CustomReportInitializer
         Dim ProtectionDecr As String
         Dim CleanDecr As String = Nothing
         If element.useCPD Then
-            Dim Devica_instance As ElectricalOMCommon.deviceInstance = element.DeviceInSC
+            Dim Devica_instance As ElectricalOMCommon.DeviceIn = element.DeviceInSC
             ProtectionDecr = "[" & element.type & "Ph] " & element.protection_description(True, True)
             ' Generic devices carry no manufacturer\type\family suffix, so all generic devices
             ' with the same description share one entry.
@@ -70,7 +70,7 @@ Partial Module CustomReportInitializer
         End If
 
         If element.use_rcd Then
-            Dim Devica_instance As ElectricalOMCommon.deviceInstance = element.DeviceInRCD
+            Dim Devica_instance As ElectricalOMCommon.DeviceIn = element.DeviceInRCD
             ProtectionDecr = "[" & element.type & "Ph] " & element.getUseRCDDescription(True, True)
             If Devica_instance.IsGeneric = False Then ProtectionDecr = ProtectionDecr & " " & Devica_instance.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name & "\" & Devica_instance.DeviceFamelyParent.DeviceType.Name & "\" & Devica_instance.DeviceFamelyParent.Name
             If element.ExcludeFromChecks = True Then ProtectionDecr = "[Existing] " & ProtectionDecr
@@ -125,7 +125,7 @@ Partial Module CustomReportInitializer
             Dim _db As ElectricalOMCommon.db = element
             If _db.useIncomerSC Then
                 ProtectionDecr = "[" & element.type & "Ph] " & _db.IncomerDescriptionSC()
-                Dim Devica_instance As ElectricalOMCommon.deviceInstance = _db.DeviceInIncomerSC
+                Dim Devica_instance As ElectricalOMCommon.DeviceIn = _db.DeviceInIncomerSC
                 If Devica_instance.IsGeneric = False Then ProtectionDecr = ProtectionDecr & " " & Devica_instance.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name & "\" & Devica_instance.DeviceFamelyParent.DeviceType.Name & "\" & Devica_instance.DeviceFamelyParent.Name
                 If element.ExcludeFromChecks = True Then ProtectionDecr = "[Existing] " & ProtectionDecr
                 CleanDecr = Nothing
@@ -150,7 +150,7 @@ Partial Module CustomReportInitializer
             If _db.useIncomerEarth Then
 
                 ProtectionDecr = "[" & element.type & "Ph] " & _db.IncomerDescriptionEARTH()
-                Dim Devica_instance As ElectricalOMCommon.deviceInstance = _db.DeviceInIncomerRCD
+                Dim Devica_instance As ElectricalOMCommon.DeviceIn = _db.DeviceInIncomerRCD
                 If Devica_instance.IsGeneric = False Then ProtectionDecr = ProtectionDecr & " " & Devica_instance.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name & "\" & Devica_instance.DeviceFamelyParent.DeviceType.Name & "\" & Devica_instance.DeviceFamelyParent.Name
                 If element.ExcludeFromChecks = True Then ProtectionDecr = "[Existing] " & ProtectionDecr
                 CleanDecr = Nothing

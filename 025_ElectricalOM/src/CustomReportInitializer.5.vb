@@ -285,7 +285,7 @@ Partial Module CustomReportInitializer
     Public Sub AddQuantitiesFromBoardInfo(_main As main, mc As MaterialCost, Optional FromReports As Boolean = False, Optional GroupEquipType As Boolean = False, Optional FilterByPage As Boolean = False)
         Dim _schematics_control As RootContainer = _main._schematics_control._ptr_root
         Dim multiThreadDbs As List(Of db) = _main.MultiThreadDbs
-        Dim sortingType As RootContainer.BoardInfo.EnumSortingTypeForBoards = RootContainer.BoardInfo.EnumSortingTypeForBoards.byName
+        Dim sortingType As RootContainer.BoardInfo.EnumSortingTypeForBoards = RootContainer.BoardInfo.EnumSortingTypeForBoards.Name
         Dim allBoards As List(Of RootContainer.BoardInfo) = _schematics_control.getAllBoards(multiThreadDbs, sortingType, Nothing, _main.ProjectData.ExcludeInactive)
         Dim alreadyDoneDistribBoards As New List(Of db)
         Dim alreadyDoneIncomers As New List(Of db)

@@ -221,11 +221,11 @@ Partial Module CustomReportInitializer
     End Sub
 
     Public Function getCablePhasePrefix(ph As Integer, el As element) As String
-        ' For type 1 the neutral is conductor 2, and for type 3 it is conductor 4. Monophase DBs
+        ' For type 1 the neutral is conductor 2, and for type 3 it is conductor 4. No-neutral DBs
         ' and phase-to-phase elements get no neutral label.
         If (el.type = 1 AndAlso ph = 2) OrElse (el.type = 3 AndAlso ph = 4) Then
             If el.Name = "DB" Then
-                If CType(el, db).PhaseType = db.EnumTypePhase.MONOPHASE Then Return Nothing
+                If CType(el, db).PhaseType = db.EnumPhaseType.OnlyThreePhase Then Return Nothing
                 If el.IsPhPh Then Return Nothing
             Else
                 If el.type = 3 Then
@@ -256,13 +256,13 @@ Partial Module CustomReportInitializer
         If element.TypeElement IsNot Nothing AndAlso element.TypeElement.IsSpare Then Return
         If element.HideConductor Then Return
         Dim poles As Integer = 5
-        ' A monophase DB drops one conductor from the single-core count.
-        If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB AndAlso CType(element, db).PhaseType = db.EnumTypePhase.MONOPHASE Then poles = 4
+        ' A no-neutral DB (PhaseType 1) drops one conductor from the single-core count.
+        If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB AndAlso CType(element, db).PhaseType = db.EnumPhaseType.OnlyThreePhase Then poles = 4
         For Each cr As CableRoute In element.Routes
             Dim des As String = cr.Description
             Dim l As Double = element.ParallelCables * cr.Length * cr.Multiplier
             ' Single-core runs count one length per conductor: 5 for a multi-phase element, 4 for
-            ' a monophase DB, 3 when type is 1. If cable_core is nonzero, the run counts once. For
+            ' a no-neutral DB, 3 when type is 1. If cable_core is nonzero, the run counts once. For
             ' example, 2 parallel × 10 m × multiplier 1, single-core, multi-phase gives 20 × 5 =
             ' 100.
             Dim q As Double = l * If(element.cable_core <> 0, 1, If(element.type <> 1, poles, 3))

@@ -195,7 +195,7 @@ Public Class DBWaysProtectionEditor
             Dim f As New CircuitDetailsPDSelection
             ' Three-phase ways use the three-phase voltage; every other way type uses the phase
             ' voltage.
-            f.ProtectiveDeviceSelectorControl1.Init(_editor.new_main, wr.WayType, _db.DC, If(wr.WayType = db.WayTypes.AC_Three_Phase, _db.VoltsThreePhase, _db.VoltsPhase), wr.Poles, wr.DeviceIn, wr.DeviceSettings, pdselector2.EnumSelectionType.PDSelection, 1, 1, 1, wr.RCBO_Type, 1, 1, 1, False, False)
+            f.ProtectiveDeviceSelectorControl1.Init(_editor.new_main, wr.WayType, _db.DC, If(wr.WayType = db.EnumType.ThreePhase, _db.VoltsThreePhase, _db.VoltsPhase), wr.Poles, wr.DeviceIn, wr.DeviceSettings, pdselector2.EnumSelectionType.PDSelection, 1, 1, 1, wr.RCBO_Type, 1, 1, 1, False, False)
             f.CheckBoxUse.Checked = True
             f.CheckBoxUse.Visible = False
             f.ProtectiveDeviceSelectorControl1.CheckBoxCurrentLimiting.Visible = False
@@ -227,7 +227,7 @@ Public Class DBWaysProtectionEditor
             End If
             Dim wr = _predefined._way_rules(e.RowIndex)
             Dim f As New CircuitDetailsPDSelection
-            f.ProtectiveDeviceSelectorControl1.Init(_editor.new_main, wr.WayType, _db.DC, If(wr.WayType = db.WayTypes.AC_Three_Phase, _db.VoltsThreePhase, _db.VoltsPhase), wr.RCD_Type, wr.RCDDeviceIn, Nothing, pdselector2.EnumSelectionType.RCD, 1, 1, 1, wr.RCD_Type, wr.RCD_AdjIn, wr.RCD_AdjIDn, wr.RCD_AdjSec, False, False)
+            f.ProtectiveDeviceSelectorControl1.Init(_editor.new_main, wr.WayType, _db.DC, If(wr.WayType = db.EnumType.ThreePhase, _db.VoltsThreePhase, _db.VoltsPhase), wr.RCD_Type, wr.RCDDeviceIn, Nothing, pdselector2.EnumSelectionType.RCD, 1, 1, 1, wr.RCD_Type, wr.RCD_AdjIn, wr.RCD_AdjIDn, wr.RCD_AdjSec, False, False)
             f.CheckBoxUse.Checked = True
             f.CheckBoxUse.Visible = False
             f.ProtectiveDeviceSelectorControl1.CheckBoxCurrentLimiting.Visible = False

@@ -34,7 +34,7 @@ Partial Class DB_Layout
         Me.SchematicsControl1.Name = "SchematicsControl1"
         Me.SchematicsControl1.pg = Nothing
         Me.SchematicsControl1.Size = New System.Drawing.Size(792, 485)
-        Me.SchematicsControl1.SymbolsLibraryControl = Nothing
+        Me.SchematicsControl1._SymbolsLibraryControl = Nothing
         Me.SchematicsControl1.TabIndex = 0
         '
         'DB_Layout

@@ -152,7 +152,7 @@ Public Class DatagridViewTextButtonHeaderCell
 
         ' The text is centred horizontally on the box and pushed below its top by three quarters
         ' of its height.
-        graphics.DrawString(strTexteditor, font, Brushes.Black, New PointF(CSingle(Me._ButtonLocation.X + Me._ButtonSize.Width / 2 - stringSize.Width / 2), Me._ButtonLocation.Y + stringSize.Height / 2 + stringSize.Height / 4))
+        graphics.DrawString(strTexteditor, font, Brushes.Black, New PointF(CSng(Me._ButtonLocation.X + Me._ButtonSize.Width / 2 - stringSize.Width / 2), Me._ButtonLocation.Y + stringSize.Height / 2 + stringSize.Height / 4))
     End Sub
 
     Protected Overrides Sub OnMouseClick(ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs)

@@ -687,14 +687,14 @@ Public Class DiscriminationStudyControl
 
     Private Sub ShowOverloadBand(ByVal m As ElectricalOMCommon.element)
         ' The first position gives the protecting element and whether its device is an incomer.
-        ' With no positions the band is drawn with no device and origin Supply.
+        ' With no positions the band is drawn with no device and origin NA.
         Dim tuples As List(Of (ElectricalOMCommon.element, Boolean)) = m.getProtectionPositions()
 
         If tuples.Count = 0 Then
-            PdViewer1.CurveViewer1.SetOverloadBand(m.getMotorOverloadBand(Nothing, Nothing, Nothing), Nothing, ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.Supply, Nothing)           'no Protection, only Motor
+            PdViewer1.CurveViewer1.SetOverloadBand(m.getMotorOverloadBand(Nothing, Nothing, Nothing), Nothing, ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.NA, Nothing)           'no Protection, only Motor
 
         Else
-            PdViewer1.CurveViewer1.SetOverloadBand(m.getMotorOverloadBand(Nothing, Nothing, Nothing), tuples(0).Item1, If(tuples(0).Item2, ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.Incomer, ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.Supply), m.getMotorOverloadCurve(Nothing, Nothing, Nothing))
+            PdViewer1.CurveViewer1.SetOverloadBand(m.getMotorOverloadBand(Nothing, Nothing, Nothing), tuples(0).Item1, If(tuples(0).Item2, ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.Incomer, ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.Overcurrent), m.getMotorOverloadCurve(Nothing, Nothing, Nothing))
         End If
 
     End Sub
@@ -761,9 +761,9 @@ Public Class DiscriminationStudyControl
         ' rebuilt.
         For Each inst As ElectricalOMCommon.CurveViewer.CurveInstance In PdViewer1.CurveViewer1.CurveInstances
             If TypeOf inst.Element Is ElectricalOMCommon.supply Then
-                ' For a supply, a Parent origin means the HV device. Any other origin is the
+                ' For a supply, an HV origin means the HV device. Any other origin is the
                 ' backup (EAC) device.
-                If inst.DeviceInOrigin = ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.Parent Then
+                If inst.DeviceInOrigin = ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.HV Then
                     ElectricalOMCommon.ProjectData.AddDeviceIn(inst.DeviceIn)
                     With CType(inst.Element, ElectricalOMCommon.supply)
                         .HVdeviceSettingsForUndo = ElectricalOMCommon.DeviceIn.CopySettings(inst.DeviceIn, inst.DeviceSettings, True)
@@ -790,7 +790,7 @@ Public Class DiscriminationStudyControl
                         ' lines must stay in this order.
                         .IncomerInnForUndo = CType(inst.Element, ElectricalOMCommon.db).DeviceInIncomerSC.getIr(CType(inst.Element, ElectricalOMCommon.db).DeviceSettingsIncomer, False, False)
                     End With
-                ElseIf inst.DeviceInOrigin = ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.Incomer_Earth Then
+                ElseIf inst.DeviceInOrigin = ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.RCDIncomer Then
                     With CType(inst.Element, ElectricalOMCommon.db)
                         .RCDIncomerId = inst.DeviceIn.Key
                         ' RCD values are written only when the device is adjustable, and only when
@@ -802,7 +802,7 @@ Public Class DiscriminationStudyControl
                         End If
                         CType(inst.Element, ElectricalOMCommon.db).ResetIncomersTimeAmperesCurveEarth()
                     End With
-                ElseIf inst.DeviceInOrigin = ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.Board_Earth Then
+                ElseIf inst.DeviceInOrigin = ElectricalOMCommon.CurveViewer.CurveInstance.EnumDeviceInOrigin.RCD Then
                     With CType(inst.Element, ElectricalOMCommon.element)
                         .RCDId = inst.DeviceIn.Key
                         If inst.HasRCDAdjustable Then

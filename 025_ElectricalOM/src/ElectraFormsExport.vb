@@ -29,7 +29,7 @@ Module ElectraFormsExport
 
         ' Three-phase boards report the three-phase voltage as Uo; every other phase type reports
         ' the phase voltage.
-        If db.type = ElectricalOMCommon.EnumPhase.ThreePhase Then myparent.Add(New XAttribute("CPD_Uo", db.VoltsThreePhase)) Else myparent.Add(New XAttribute("CPD_Uo", db.VoltsPhase))
+        If db.type = ElectricalOMCommon.db.EnumType.ThreePhase Then myparent.Add(New XAttribute("CPD_Uo", db.VoltsThreePhase)) Else myparent.Add(New XAttribute("CPD_Uo", db.VoltsPhase))
 
         If db._use_rcd Then
             ' RCD attributes are written only when the board uses an RCD and has an RCD device.

@@ -417,10 +417,10 @@ Module Electrical2OMeditionImport
             supply_node.Ra = CDbl(XMLNode.Attributes.Item("Ra").Value.Replace(REPLACE_SEPARATOR, SYSTEM_SEPARATOR))
             supply_node.Xa = CDbl(XMLNode.Attributes.Item("Xa").Value.Replace(REPLACE_SEPARATOR, SYSTEM_SEPARATOR))
 
-            ' A stored maxAllowVolts of exactly 1 selects the 113 V touch-voltage setting; any
+            ' A stored maxAllowVolts of exactly 1 selects the 25 V touch-voltage setting; any
             ' other value leaves it unchanged.
             If CDbl(XMLNode.Attributes.Item("maxAllowVolts").Value.Replace(REPLACE_SEPARATOR, SYSTEM_SEPARATOR)) = 1 AndAlso supply_node.PremisesSettings IsNot Nothing Then
-                supply_node.PremisesSettings.TouchVoltageSetting = PremisesSettings.EnumTouchVoltage._113V
+                supply_node.PremisesSettings.TouchVoltageSetting = PremisesSettings.EnumTouchVoltage.TV_25
             End If
 
             ' Length is parsed as Double, then CInt rounds half to even, e.g. 12.5 -> 12 and 13.5

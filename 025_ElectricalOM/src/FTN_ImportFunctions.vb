@@ -339,7 +339,7 @@ Module FTN_ImportFunctions
             ' that bsEn, type and rating.
             Dim cacheKey As String = "Generic_" & bsEn & "_Type " & If(String.IsNullOrWhiteSpace(typeNo), "", typeNo) & "_" & ratingA
             If deviceCache.ContainsKey(cacheKey) Then Return deviceCache(cacheKey)
-            Dim eomCode As String = getEomCodeFromPDdevice("Generic", bsEn, "", "Type " & If(String.IsNullOrWhiteSpace(typeNo), "", typeNo), ratingA, breakingCapacity)
+            Dim eomCode As String = PDimportFunctions.PDEntity.getEomCodeFromPDdevice("Generic", bsEn, "", "Type " & If(String.IsNullOrWhiteSpace(typeNo), "", typeNo), ratingA, breakingCapacity)
             ' A Nothing result is not cached. The lookup is repeated for each later item with the
             ' same key, and each one falls back to the fixed id.
             If eomCode IsNot Nothing Then
@@ -369,7 +369,7 @@ Module FTN_ImportFunctions
             ' bsEn "60898", typeNo "B" and rating "32" give the key "Generic_60898_Type B_32".
             Dim cacheKey As String = "Generic_" & bsEn & "_Type " & If(String.IsNullOrWhiteSpace(typeNo), "", typeNo) & "_" & ratingA
             If deviceCache.ContainsKey(cacheKey) Then Return deviceCache(cacheKey)
-            Dim eomCode As String = getEomCodeFromPDdevice("Generic", bsEn, "", "Type " & If(String.IsNullOrWhiteSpace(typeNo), "", typeNo), ratingA, breakingCapacity)
+            Dim eomCode As String = PDimportFunctions.PDEntity.getEomCodeFromPDdevice("Generic", bsEn, "", "Type " & If(String.IsNullOrWhiteSpace(typeNo), "", typeNo), ratingA, breakingCapacity)
             If eomCode IsNot Nothing Then
                 deviceCache.Add(cacheKey, eomCode)
                 Return eomCode

@@ -160,7 +160,7 @@ Partial Module Functions
 
 
         If Not element.ParentForSchedules Is Nothing Then
-            If element.ParentForSchedules.TreeNodeType <> Tree.TreeNode.EnumTreeNodeTypeExt.System_DbBoard Then
+            If element.ParentForSchedules.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.DB Then
                 PE = element.ParentForSchedules
                 Dim index = element.Index
             Else
@@ -293,7 +293,7 @@ Partial Module Functions
                 ' element's direct parent supplied it.
                 direction = "B"
                 If PE.Parent IsNot Nothing Then
-                    If PE.Parent.TreeNodeType <> Tree.TreeNode.EnumTreeNodeTypeExt.System_DbBoard Then
+                    If PE.Parent.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.DB Then
                         Dim index = PE.Index
                         PE = PE.Parent
                     Else
@@ -309,7 +309,7 @@ Partial Module Functions
 
         ' The supply's EAC protection is used only when no board gave a rating and the walk ended
         ' on a System_Supply node.
-        If idn = 0 AndAlso Not PE Is Nothing AndAlso PE.TreeNodeType = Tree.TreeNode.EnumTreeNodeTypeExt.System_Supply Then
+        If idn = 0 AndAlso Not PE Is Nothing AndAlso PE.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Supply Then
             Dim sup As supply = PE
             If sup.UseEACProtection AndAlso sup.EACProtectionDeviceIn.IDn_RCD(sup.EACdeviceSettings) > 0 Then
                 idn = sup.EACProtectionDeviceIn.IDn_RCD(sup.EACdeviceSettings)

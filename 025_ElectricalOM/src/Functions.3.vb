@@ -252,11 +252,11 @@ Partial Module Functions
                         ' flags are set.
                         If thisDb.useIncomerSC Then
 
-                            Upstream = New TimeAmparesCurve(thisDb.DeviceInIncomerSC, thisDb.DeviceSettingsIncomer, thisDb.DC_Ikm_Incomer, thisDb.getParallelProtectionWithDeratingIncomer, , this.getVoltStep(UpstreamTx), UpstreamTx)
+                            Upstream = New TimeAmparesCurve(thisDb.DeviceInIncomerSC, thisDb.DeviceSettingsIncomer, thisDb.DC_Ikm_Incomer, thisDb.getParallelProtectionWithDeratingIncomer, False, this.getVoltStep(UpstreamTx), UpstreamTx, False)
 
                         ElseIf thisDb.useCPD Then
 
-                            Upstream = New TimeAmparesCurve(thisDb.DeviceInSC, thisDb.DeviceSettings, thisDb.DC_Ikm, thisDb.getParallelProtectionWithDerating, , this.getVoltStep(UpstreamTx), UpstreamTx)
+                            Upstream = New TimeAmparesCurve(thisDb.DeviceInSC, thisDb.DeviceSettings, thisDb.DC_Ikm, thisDb.getParallelProtectionWithDerating, False, this.getVoltStep(UpstreamTx), UpstreamTx, False)
 
                         End If
 
@@ -283,13 +283,13 @@ Partial Module Functions
 
                         If thisSupply.UseEACProtection Then
 
-                            Upstream = New TimeAmparesCurve(thisSupply.EACProtectionDeviceIn, thisSupply.EACdeviceSettings, thisSupply.DC_Ikm, thisSupply.ParallelProtection * thisSupply.ParallelProtectionDerating, , this.getVoltStep(UpstreamTx), UpstreamTx)
+                            Upstream = New TimeAmparesCurve(thisSupply.EACProtectionDeviceIn, thisSupply.EACdeviceSettings, thisSupply.DC_Ikm, thisSupply.ParallelProtection * thisSupply.ParallelProtectionDerating, False, this.getVoltStep(UpstreamTx), UpstreamTx, False)
 
                         ElseIf thisSupply.AllowHVProtection AndAlso thisSupply.UseHVProtection Then
 
                             ' Type 3 and phase-phase circuits use three-phase volts directly.
                             ' Others convert their phase volts using the supply connection.
-                            Upstream = New TimeAmparesCurve(thisSupply.HVProtectionDeviceIn, thisSupply.HVdeviceSettings, 1, thisSupply.HVParallelProtection * thisSupply.HVParallelProtectionDerating, , thisSupply.getHVtoLVVoltageMultipierForDowstreamTxSelectivityCheck(If(this.type = 3 OrElse this.IsPhPh, this.VoltsThreePhase, get3PhVoltsFrom1Ph(this.VoltsPhase, thisSupply.SupplyConnection))), UpstreamTx)
+                            Upstream = New TimeAmparesCurve(thisSupply.HVProtectionDeviceIn, thisSupply.HVdeviceSettings, 1, thisSupply.HVParallelProtection * thisSupply.HVParallelProtectionDerating, False, thisSupply.getHVtoLVVoltageMultipierForDowstreamTxSelectivityCheck(If(this.type = 3 OrElse this.IsPhPh, this.VoltsThreePhase, get3PhVoltsFrom1Ph(this.VoltsPhase, thisSupply.SupplyConnection))), UpstreamTx, False)
 
                         End If
 

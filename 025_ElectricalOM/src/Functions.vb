@@ -71,20 +71,20 @@ Partial Module Functions
     ''' three-phase one. A type with no match returns Nothing, so callers must allow for no image.
     ''' </summary>
     Friend Function getCPCTypeImage(ByVal type As CPCType, ByVal ph As Integer, ByVal ECC As Boolean, Optional ByVal CableCode As String = Nothing, Optional ByVal IsVFD As Boolean = False, Optional ByVal vdf_screebed As Boolean = False) As Image
-        Dim Main As mainform = _MainForm.ActiveMain
+        Dim Main As main = _MainForm.ActiveMain
         If vdf_screebed = True Then
-            If type = CPCType.VDF_NOT_SERIES Then
+            If type = CPCType.Screen_separate_only Then
                 Return My.Resources.SUBCAB_VFD_NS
-            ElseIf type = CPCType.VDF_SERIES Then
+            ElseIf type = CPCType.Screen_integral_and_separate Then
                 Return My.Resources.SUBCAB_VFD_S
             Else
                 Return My.Resources.SUBCAB_VFD
             End If
         Else
             If IsVFD = True Then
-                If type = CPCType.VDF_NOT_SERIES Then
+                If type = CPCType.Screen_separate_only Then
                     Return My.Resources._3_3_NS
-                ElseIf type = CPCType.VDF_SERIES Then
+                ElseIf type = CPCType.Screen_integral_and_separate Then
                     Return My.Resources._3_3_S
                 Else
                     Return My.Resources._3PLUSVFD
@@ -207,19 +207,19 @@ Partial Module Functions
                     Else
                         Return My.Resources.busbarCaseAndIn_3ph
                     End If
-                ElseIf type = CPCType.VDF Then
+                ElseIf type = CPCType.Screen_integral Then
                     If ph = 1 Then
                         Return My.Resources.screen_integral_only_1ph
                     Else
                         Return My.Resources.screen_integral_only_3ph
                     End If
-                ElseIf type = CPCType.VDF_SERIES Then
+                ElseIf type = CPCType.Screen_integral_and_separate Then
                     If ph = 1 Then
                         Return My.Resources.screen_integral_separate_1ph
                     Else
                         Return My.Resources.screen_integral_separate_3ph
                     End If
-                ElseIf type = CPCType.VDF_NOT_SERIES Then
+                ElseIf type = CPCType.Screen_separate_only Then
                     If ph = 1 Then
                         Return My.Resources.screen_separate_only_1ph
                     Else

@@ -219,9 +219,9 @@ Public Class InrushStepsForm
                 it.SubItems.Add(If(c.Inrush > 0, Math.Round(c.Inrush, 2).ToString, ""))
                 it.SubItems.Add(If(c.Inrush > 0, Math.Round(c.Duration, 3).ToString, ""))
                 it.SubItems.Add(Math.Round(c.Running, 2).ToString)
-                ' A circuit whose reason is Ατομο is shown as Τιποτά, so it is neither greyed nor
-                ' given a reason.
-                Dim sk As InrushSkipReason = If(c.Skipped = InrushSkipReason.Ατομο, InrushSkipReason.None, c.Skipped)
+                ' A not-started circuit already sits in the not-started group, so its reason is
+                ' not repeated and it is not greyed.
+                Dim sk As InrushSkipReason = If(c.Skipped = InrushSkipReason.NotStarted, InrushSkipReason.None, c.Skipped)
                 it.SubItems.Add(CumulativeInrushPanel.skipText(sk))
                 If sk <> InrushSkipReason.None Then it.ForeColor = Drawing.SystemColors.GrayText
                 ListViewCircuits.Items.Add(it)

@@ -99,7 +99,7 @@ Public NotInheritable Class DeviceInConverter
                             parentelement.PDSCID = i.ProtectiveDeviceSelectorControl1._DeviceIn.Key
                             parentelement.DeviceSettings = i.ProtectiveDeviceSelectorControl1._DeviceSettings
                             parentelement.CPDPoles = i.ProtectiveDeviceSelectorControl1.ComboBoxPoles.SelectedItem
-                            parentelement.UseLimited = CType(i.ProtectiveDeviceSelectorControl1, pdselector2).CheckBoxCurrentLimiting.Checked
+                            parentelement.UseLimited = i.ProtectiveDeviceSelectorControl1.CheckBoxCurrentLimiting.Checked
                         End If
                         ' The name prefix picks the editor that recalculates the circuit. Names
                         ' starting with neither prefix get no editor pass.
@@ -389,7 +389,7 @@ Public MustInherit Class PropertySchematicItems
                             If mygrouptag.Internal.get_way_of_device_at_side_b(_shape) >= 0 Then
                                 ' A device at the exit side is offset past the side-B ways. Module
                                 ' 2 with 6 side-B ways gives index 8.
-                                mymodule += mygrouptag.Internal._number_of_ways(VDFTypes.FeederSide.SIDE_B)
+                                mymodule += mygrouptag.Internal._number_of_ways(VDFTypes.FeederSide.Two)
                             End If
 
                         ElseIf Not _shape._owner.Group Is Nothing AndAlso TypeOf _shape._owner.Group Is Primitives.LeveledOM Then

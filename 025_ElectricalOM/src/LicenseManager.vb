@@ -684,6 +684,7 @@ Public Class LicenseManager
         MiddleEast
         SECalcs
         eom_india_international
+        Cables
 
     End Enum
 

@@ -572,19 +572,19 @@ Partial Public Class main
     End Sub
     ''' <summary>
     ''' Each SetArcLabel overload applies the arc label through the given target's own
-    ''' _setBlockAttribute.
+    ''' SetCalcLabel.
     ''' </summary>
     Public Sub SetArcLabelDB(ByVal pd As CustomFeeder, ByVal arc As ArcCalc)
-        _set_arc_label(arc, AddressOf pd._setBlockAttribute)
+        _set_arc_label(arc, AddressOf pd.SetCalcLabel)
     End Sub
     Public Sub SetArcLabelFinalLoadFloading(ByVal pd As FloatingLoad, ByVal arc As ArcCalc)
-        _set_arc_label(arc, AddressOf pd._setBlockAttribute)
+        _set_arc_label(arc, AddressOf pd.SetCalcLabel)
     End Sub
     Public Sub SetArcLabelFinalLoad(ByVal pd As FinalCircuit, ByVal arc As ArcCalc)
-        _set_arc_label(arc, AddressOf pd._setBlockAttribute)
+        _set_arc_label(arc, AddressOf pd.SetCalcLabel)
     End Sub
     Public Sub SetArcLabelSpareLoad(ByVal pd As PelmeRa.VDFTypes.Spare, ByVal arc As ArcCalc)
-        _set_arc_label(arc, AddressOf pd._setBlockAttribute)
+        _set_arc_label(arc, AddressOf pd.SetCalcLabel)
     End Sub
     ''' <summary>
     ''' A null arc does nothing. When the applied label is empty the kept flag is dropped. Otherwise
@@ -593,7 +593,7 @@ Partial Public Class main
     ''' </summary>
     Public Sub SetArcLabel(ByVal pd As Device, ByVal arc As ArcCalc)
         If arc IsNot Nothing Then
-            _set_arc_label(arc, AddressOf pd._setBlockAttribute)
+            _set_arc_label(arc, AddressOf pd.SetCalcLabel)
             If arc.SchematicLabelApplied = "" Then
                 arc.CopiedLabelKept = False
             Else

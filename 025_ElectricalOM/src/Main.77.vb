@@ -87,7 +87,7 @@ Partial Public Class main
         Dim blocksDict As New List(Of vdBlock)
         Dim frames As New List(Of vdBlock)
         Dim frameInserts As New HashSet(Of vdFigure)
-        For Each fr As Frame In Me._schematics_control._ptr_root._layers_frames_dictionary.Values
+        For Each fr As PelmeRa.Frame In Me._schematics_control._ptr_root._layers_frames_dictionary.Values
             If fr IsNot Nothing AndAlso fr._frame_figure IsNot Nothing Then
                 frameInserts.Add(fr._frame_figure)
             End If

@@ -71,8 +71,8 @@ Partial Public Class main
                             ' Replace is allowed in a switchboard, or in a distribution board
                             ' when the replaced element is not itself a distribution board;
                             ' anything else ends in the refusal message.
-                            If CType(tempdb, element).type = CircuitType.Switchboard OrElse
-                           (CType(tempdb, element).type = CircuitType.DistributionBoard AndAlso tempele.type <> CircuitType.DistributionBoard) Then
+                            If tempdb.isSwitchboard OrElse
+                           (Not tempdb.isSwitchboard AndAlso Not TypeOf tempele Is db) Then
 
                                 _schematics_control.ClearSymbolProperty(False)
                                 _TreeView1.BeginUpdate()
@@ -103,7 +103,7 @@ Partial Public Class main
                                 ' switchboard, rebuilds bridges and breadth here; setbreadth
                                 ' then skips the final-circuit layout below.
                                 If p_element.type <> tempele.type OrElse
-                               (p_element.type = CircuitType.DistributionBoard AndAlso CType(tempdb, element).type = CircuitType.Switchboard) Then
+                               (TypeOf p_element Is db AndAlso tempdb.isSwitchboard) Then
                                     tempdb.ExtendedTag.FixBridges()
                                     tempdb.ExtendedTag.SetBreadth(0, True)
                                     setbreadth = True

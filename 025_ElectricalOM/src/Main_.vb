@@ -88,7 +88,7 @@ Partial Public Class main
             _element = New element
             _element = copy_any(_MainForm.e_dropnode, True, True)
 
-            If sender IsNot ΕπικόλησηΜεΑντικатаστασηToolStripMenuItemPlaceholder Then ami1 = BeginUndo("Replace and delete", True, False)
+            If sender IsNot ΕπικόλησηΜεΑντικατάστασηToolStripMenuItem Then ami1 = BeginUndo("Replace and delete", True, False)
 
         End If
 

@@ -83,8 +83,8 @@ Public Class ManualSelectivityStudy
             ' family.
             Dim overload_origin As CurveViewer.CurveInstance.EnumDeviceInOrigin = Nothing
             If near IsNot Nothing Then
-                If near.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.RCD1PhT1 OrElse near.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.RCD3PhT1 Then
-                    overload_origin = CurveViewer.CurveInstance.EnumDeviceInOrigin.Residential
+                If near.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.RCD Then
+                    overload_origin = CurveViewer.CurveInstance.EnumDeviceInOrigin.RCD
                 End If
             End If
 
@@ -303,7 +303,7 @@ Public Class ManualSelectivityStudy
                 ' CheckOverload builds its curves the same way, so keep both in step.
                 Dim ct = If(dev.CTRatio = 0, 1, dev.CTRatio)
                 Return New TimeAmparesCurve(dev.DeviceIn, settings, 0R, dev.Parallel * dev.Derating * ct, False,
-                                            If(dev.VoltageStep <= 0, 1, dev.VoltageStep))
+                                            If(dev.VoltageStep <= 0, 1, dev.VoltageStep), Nothing, False)
             End If
             i += dir
         End While
@@ -668,7 +668,7 @@ Public Class ManualSelectivityStudy
             If nearest Is Nothing Then nearest = dev
             Dim settings = If(dev.Settings Is Nothing, Nothing, DeviceIn.CopySettings(dev.DeviceIn, dev.Settings, False))
             Dim ct = If(dev.CTRatio = 0, 1, dev.CTRatio)
-            upstream_overloads.Add(New TimeAmparesCurve(dev.DeviceIn, settings, 0, dev.Parallel * dev.Derating * ct, False, If(dev.VoltageStep <= 0, 1, dev.VoltageStep)))
+            upstream_overloads.Add(New TimeAmparesCurve(dev.DeviceIn, settings, 0, dev.Parallel * dev.Derating * ct, False, If(dev.VoltageStep <= 0, 1, dev.VoltageStep), Nothing, False))
         Next
 
         If upstream_overloads.Count > 0 Then
@@ -933,9 +933,9 @@ Public Class ManualSelectivityStudy
                 If db.IsTransformerAC Then
                     Dim tx As SelectivityItemTransformer = SelectivityItemTransformer.getDefault(SelectivityItemTransformer.EnumTxType.LVLV)
                     ' Single-phase uses the phase voltage. Otherwise the three-phase voltage comes
-                    ' from the phase voltage, with connection 0 treated as TN and any other value
-                    ' as TN_S.
-                    tx.SecondaryVolts = If(e.type = 1, db.TransformerVoltsPhase, Electrical2OMeditionFunctions.get3PhVoltsFrom1Ph(db.TransformerVoltsPhase, If(db._TransformerConnection = 0, supply.EnumSupplyConnection.TN, supply.EnumSupplyConnection.TN_S)))
+                    ' from the phase voltage, with connection 0 treated as Star and any other value
+                    ' as Delta.
+                    tx.SecondaryVolts = If(e.type = 1, db.TransformerVoltsPhase, Electrical2OMeditionFunctions.get3PhVoltsFrom1Ph(db.TransformerVoltsPhase, If(db._TransformerConnection = 0, supply.EnumSupplyConnection.Star, supply.EnumSupplyConnection.Delta)))
                     tx.RatingKVA = db._TransformerKVA
                     tx.SinglePhase = (e.type = 1)
                     tx.InrushDuration = db._TransformerInrushDuration
@@ -1064,7 +1064,7 @@ Public Class ManualSelectivityStudy
     Public Sub OnDeviceSequenceSelection(item As SelectivityItemDevice, fault As Double)
         If item IsNot Nothing Then
             PdViewer1.CurveViewer1.plotFault(item.Fault)
-            PdViewer1.CurveViewer1.HilightDevice(item, CurveViewer.CurveInstance.EnumDeviceInOrigin.Manual)
+            PdViewer1.CurveViewer1.HilightDevice(item, CurveViewer.CurveInstance.EnumDeviceInOrigin.Overcurrent)
         Else
             PdViewer1.CurveViewer1.plotFault(fault)
         End If

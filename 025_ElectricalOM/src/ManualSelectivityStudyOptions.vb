@@ -197,11 +197,11 @@ Public Class ManualSelectivityStudyOptions
 
             ' Each entry holds the frame's default, the current value for this study's layer
             ' (Nothing if unset), False, and layer scope.
-            attr.Add(pair.Key, (pair.Value, currentValue, False, CustomAttributesEditor.AttributesScope.Layers))
+            attr.Add(pair.Key, (pair.Value, currentValue, False, CustomAttributesEditor.AttributesScope.Layer))
         Next
 
         Using frm As New CustomAttributesForm(_main)
-            frm.AttrEditor.Mode = CustomAttributesEditor.AttributesEditorMode.ValueEdit
+            frm.AttrEditor.Mode = CustomAttributesEditor.AttributesEditorMode.LocalEdit
             frm.AttrEditor._attributes = attr
             ' A blank or whitespace study name falls back to "Study" as the page caption.
             frm.AttrEditor.Pages = New List(Of CustomAttributesEditor.ComboBoxLayer) From {New CustomAttributesEditor.ComboBoxLayer(If(TextBoxStudyText(), "Study"), layerKey)}

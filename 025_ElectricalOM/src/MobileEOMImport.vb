@@ -238,7 +238,7 @@ Public Class MobileEOMImport
                                     addNode = False
                                     errormsg = "Final loads cannot be connected to the main supply!"
                                 Else
-                                    If sup.type = Tree.TreeNode.EnumTypeOfSupply.alternative AndAlso CType(x.Attribute("Phase").Value, Integer) > 2 Then
+                                    If sup.type = Tree.TreeNode.EnumType.SinglePhase AndAlso CType(x.Attribute("Phase").Value, Integer) > 2 Then
                                         addNode = False
                                         errormsg = "Phase mismatch!"
                                     ElseIf sup.Nodes.Count > 0 Then
@@ -258,7 +258,7 @@ Public Class MobileEOMImport
                                     ' three-phase-with-neutral switchboard, and at least two more
                                     ' ways must follow it. For example, a spare at index 3 needs
                                     ' Nodes.Count of at least 6, so that ways 4 and 5 exist.
-                                    If sp.__color = Color.Sienna AndAlso CType(sp.Parent, db).type = Tree.TreeNode.EnumTypeOfNode.ThreePhasedWithNeutralSwitchboard AndAlso sp.Parent.Nodes.Count > _index + 2 Then
+                                    If sp.__color = Color.Sienna AndAlso CType(sp.Parent, db).type = Tree.TreeNode.EnumType.ThreePhase AndAlso sp.Parent.Nodes.Count > _index + 2 Then
                                         addNode = True
                                     End If
                                 Else
@@ -324,10 +324,10 @@ Public Class MobileEOMImport
                                     ' removed.
                                     p.Nodes.Insert(_in, el)
                                     p.Nodes.RemoveAt(_in + 1)
-                                    ' A board takes three ways, so the two ways after it are
+                                    ' A three-phase circuit takes three ways, so the two ways after it are
                                     ' removed as well. Each removal shifts the next way down to
                                     ' _in + 1.
-                                    If el.type = Tree.TreeNode.EnumTypeOfElement.DB Then
+                                    If el.type = Tree.TreeNode.EnumType.ThreePhase Then
                                         p.Nodes.RemoveAt(_in + 1)
                                         p.Nodes.RemoveAt(_in + 1)
                                     End If
@@ -660,13 +660,13 @@ Public Class MobileEOMImport
                                         If b.isSwitchboard = False Then
                                             Dim sp As New spare
                                             sp.Color = Color.Sienna 'default
-                                            If b.type = Tree.TreeNode.EnumTypeOfNode.SinglePhasedSwitchboard Then
+                                            If b.type = Tree.TreeNode.EnumType.SinglePhase Then
                                                 'default
                                                 sp.Color = b.Color
                                             End If
                                             b.Nodes.Insert(_index, sp)
                                             sp.RefreshNote(False)
-                                            If el.type = Tree.TreeNode.EnumTypeOfElement.DB Then
+                                            If el.type = Tree.TreeNode.EnumType.ThreePhase Then
                                                 Dim sp2 As New spare
                                                 sp2.Color = Color.Black
                                                 b.Nodes.Insert(_index + 1, sp2)

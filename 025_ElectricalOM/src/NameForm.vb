@@ -17,7 +17,7 @@ Friend Class NameForm
     Private Sub New(title As String, prompt As String, value As String)
         Me.Text = title
         ' Throws if _MainForm is Nothing or not an XtraForm.
-        Me.Icon = DirectCast(_MainForm, DevExpress.XtraEditors.XtraForm).Icon
+        Me.Icon = _MainForm.Icon
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MinimizeBox = False : Me.MaximizeBox = False : Me.ShowInTaskbar = False

@@ -71,11 +71,11 @@ Partial Class OptionsNew
             ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.Custom
         ElseIf ComboBoxCoreReg.SelectedIndex > 0 Then
             If ComboBoxCoreReg.SelectedIndex = 1 Then
-                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.Custom
+                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation._IEC60364
             ElseIf ComboBoxCoreReg.SelectedIndex = 2 Then
-                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.ASNZS3000
+                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation._NEC_USA
             ElseIf ComboBoxCoreReg.SelectedIndex = 3 Then
-                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.Custom
+                ElectricalOMCommon.GlobalData.Regulation = ElectricalOMCommon.GlobalData.EnumRegulation.ASNZS3000
             End If
         Else
             ' With no selection the result is _18th2026, even when Allow18th is off.
@@ -303,7 +303,7 @@ Partial Class OptionsNew
         LoadSetCheckboxValue(CheckBoxEnableCurrentLimiting, isLoad, False)
         LoadSetCheckboxValue(CheckBoxLengthAllowance, isLoad, False)
         ' The default is 5. The decimal control value is converted to Double for GlobalData.
-        LoadSetDecimalValue(NumericUpDownLengthAllowance, isLoad, 5)
+        LoadSetNumericValue(NumericUpDownLengthAllowance, isLoad, 5)
         ElectricalOMCommon.GlobalData.Options_DefaultUseLengthAllowance = CheckBoxLengthAllowance.Checked
         ElectricalOMCommon.GlobalData.Options_DefaultLengthAllowance = CDbl(NumericUpDownLengthAllowance.Value)
 

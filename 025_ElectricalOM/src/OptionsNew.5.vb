@@ -281,7 +281,7 @@ Partial Public Class OptionsNew
         ' Without an active main window, the preview shows the frame without project info.
         If main IsNot Nothing Then
 
-            DrawingFunctions.SetProjectInfoToFrameBlock(main, ModuleParentEnum.Frame, block, "1", "2", "3")
+            DrawingFunctions.SetProjectInfoToFrameBlock(main, ModuleParentEnum.Schematic, block, "1", "2", "3")
 
         End If
         PageRenameForm.setFrameToPic(block.ToDocument(), PictureBoxFrame)

@@ -216,7 +216,7 @@ Partial Public Class OptionsNew
             Dim g As PelmeRa.Primitives.GroupOM = db.Tag
             g.Small3ph = CheckBoxSmall3ph.Checked
             ' Recomputes the group breadth so the changed symbol size takes effect in the layout.
-            g.SetBreadth(0, True)
+            CType(g, PelmeRa.Primitives.LayoutOM).SetBreadth(0, True)
         Next
         main.__schematics_control._ptr_root.EnableRedraw(redraw, True)
         main.__schematics_control.ActiveDoc.Redraw(True)

@@ -77,7 +77,7 @@ Partial Module PDimportFunctions
                             ' The IsNot Nothing test short-circuits a missing Protected element to
                             ' False. The Catch covers a value that does not parse as an XML
                             ' boolean.
-                            ovcurrent_pd_protected = c.x.Element("_pdc").Element("Protected") IsNot Nothing AndAlso c.x.Element("_pdc").Element("Protected")
+                            ovcurrent_pd_protected = c.x.Element("_pdc").Element("Protected") IsNot Nothing AndAlso CBool(c.x.Element("_pdc").Element("Protected"))
                         Catch ex As Exception
                             ovcurrent_pd_protected = False
                         End Try
@@ -93,7 +93,7 @@ Partial Module PDimportFunctions
                 ElseIf c.EntityType = PDEntiryType.InTx OrElse c.EntityType = PDEntiryType.InTx Then
                     OvercurrentPd = c.x.Element("_pdc").Element("OvercurrentPd")
                     Try
-                        ovcurrent_pd_protected = c.x.Element("_pdc").Element("Protected") IsNot Nothing AndAlso c.x.Element("_pdc").Element("Protected")
+                        ovcurrent_pd_protected = c.x.Element("_pdc").Element("Protected") IsNot Nothing AndAlso CBool(c.x.Element("_pdc").Element("Protected"))
                     Catch ex As Exception
                         ovcurrent_pd_protected = False
                     End Try
@@ -122,7 +122,7 @@ Partial Module PDimportFunctions
                         Else 'keep as it is
                             OvercurrentPd = c.Source(0).x.Element("_pdc").Element("OvercurrentPd")
                             Try
-                                ovcurrent_pd_protected = c.Source(0).x.Element("_pdc").Element("Protected") IsNot Nothing AndAlso c.Source(0).x.Element("_pdc").Element("Protected")
+                                ovcurrent_pd_protected = c.Source(0).x.Element("_pdc").Element("Protected") IsNot Nothing AndAlso CBool(c.Source(0).x.Element("_pdc").Element("Protected"))
                             Catch ex As Exception
                                 ovcurrent_pd_protected = False
                             End Try

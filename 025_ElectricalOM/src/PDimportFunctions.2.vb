@@ -479,7 +479,7 @@ Partial Module PDimportFunctions
             dvctegory = "Floor warming installations"
         ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.StorageSpaceHeaters Then
             dvctegory = "Storage space heaters"
-        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.General Then
+        ElseIf typeEl = FinalCircuits.FinalCircuitType.EnumDiversityCategories.OtherFinalCircuits Then
             dvctegory = "General"
         Else
             ' Any other category falls back to the standard final circuits table.

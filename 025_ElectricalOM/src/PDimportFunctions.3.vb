@@ -17,7 +17,7 @@ Partial Module PDimportFunctions
 
             ' Motors and public lighting get a second list keyed True, so special cases can be
             ' counted apart from ordinary ones.
-            If ee = EnumDiversityCategories.Motors Or ee = EnumDiversityCategories.EnumDiversity_Public_Lighting Then
+            If ee = EnumDiversityCategories.Motors Or ee = EnumDiversityCategories.Lighting Then
                 kp = New KeyValuePair(Of ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories, Boolean)(ee, True)
                 eltLists.Add(kp, New List(Of element))
             End If
@@ -38,7 +38,7 @@ Partial Module PDimportFunctions
                                 End If
                             End If
 
-                        ElseIf kp.Key = EnumDiversityCategories.EnumDiversity_Public_Lighting Then
+                        ElseIf kp.Key = EnumDiversityCategories.Lighting Then
 
                             If db.StreetLight Then
                                 If Not kp.Value Then

@@ -428,7 +428,7 @@ Partial Module PDimportFunctions
                                             ' The matching works on a copy of the settings. The
                                             ' copy is assigned back to the element only when a
                                             ' Current value matches.
-                                            Dim copied_settings = ElectricalOMCommon.DeviceIn.CopySettings(info_info, info_info.Settings)
+                                            Dim copied_settings = ElectricalOMCommon.DeviceIn.CopySettings(info_info, info_info.Settings, True)
                                             For Each single_setting In copied_settings
                                                 For Each set_type In single_setting.Settings
                                                     If (set_type.SettingType = DeviceIn.DeviceSetting.SettingTypes.LC) Then
@@ -748,7 +748,7 @@ skipp:
                                 ' from the label only.
                                 If (frm.CheckBoxPagesForSources.Checked AndAlso other_sources.Count > 1) Then
                                     Dim CalculatedTexti As String = s.Text.Replace("#@@#", "")
-                                    Call new_main._schematics_control._ptr_root._set_layer_label(new_main.LayersComboBox.Items.Item(new_main.LayersComboBox.SelectedIndex), CalculatedTexti, "", "", CalculatedTexti)
+                                    Call new_main._schematics_control._ptr_root._set_layer_label(new_main.LayersComboBox.Items.Item(new_main.LayersComboBox.SelectedIndex), CalculatedTexti, "", "", "", CalculatedTexti)
                                 End If
                                 If (s.VELROTEC_supply_method_index = 4) Then
                                     s.SupplySymbolName = DefaultSymbols.GetDefaultSymbolName(100000008)
@@ -759,7 +759,7 @@ skipp:
                                         s._UseHVProtection = True
                                         s._HVProtectionID = "3C894E176E380CA65CF94D30"
                                         s.UsingSpecialDeviceOne = True
-                                        s.HVdeviceSettings = ElectricalOMCommon.DeviceIn.CopySettings(s.HVProtectionDeviceIn, s.HVProtectionDeviceIn.Settings)
+                                        s.HVdeviceSettings = ElectricalOMCommon.DeviceIn.CopySettings(s.HVProtectionDeviceIn, s.HVProtectionDeviceIn.Settings, True)
                                         CType(s.HVdeviceSettings(0).Selected, DeviceIn.DeviceSettingRelay).RelayRating = spare_dev_settings_bypas
                                     End If
                                 ElseIf (s.VELROTEC_supply_method_index = 5) Then
@@ -787,7 +787,7 @@ skipp:
                                 new_created_supplies.Add(s)
                             End If
                             new_main.SetActiveSupplyInternal(s, True)
-                            s.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.Commercial
+                            s.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.Offices
                             ' TT earthing sets system index 1 and Ra from the electrode
                             ' resistance. Any other earthing keeps the defaults.
                             If (PDEntity1.x.Element("SystemEarthing").Value = "TT") Then
@@ -1069,7 +1069,7 @@ skipp:
                                                     Catch ex As Exception
 
                                                     End Try
-                                                    ss2.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.Commercial
+                                                    ss2.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.Offices
                                                     If (PDEntity1.x.Element("SystemEarthing").Value = "TT") Then
                                                         ss2.systima_paroxis_index = 1
                                                         ss2.Ra = PDEntity1.x.Element("TTEarthing").Element("Electrode_Re").Value
@@ -1125,7 +1125,7 @@ skipp:
                                                         Dim id = b_db.Switchboards.IndexOf(switchboard_hide)
                                                         If (id >= 0) Then
                                                             Dim removed_count As UInteger
-                                                            CType(switchboard_hide.Tag, ExposedOM).Internal._remove_conductor_other_source(id, removed_count)
+                                                            CType(switchboard_hide.Tag, BaseOM).Internal._remove_conductor_other_source(id, removed_count)
                                                         End If
                                                         b_db.Regrow()
                                                     Else
@@ -1137,7 +1137,7 @@ skipp:
                                                             PDEntity.SetProtectiveDeviceDetails(PDEntity1.DestinationLinks(0), switchboard_cable.TreeNode)
                                                             Dim id = b_db.Switchboards.IndexOf(switchboard_cable)
                                                             If (id >= 0) Then
-                                                                CType(switchboard_cable.Tag, ExposedOM).Internal.install_conductor(id, CType(switchboard_cable.TreeNode, element).CableLabelForSchematic, Nothing, switchboard_cable.TreeNode)
+                                                                CType(switchboard_cable.Tag, BaseOM).Internal.install_conductor(id, CType(switchboard_cable.TreeNode, element).CableLabelForSchematic, Nothing, switchboard_cable.TreeNode)
                                                                 b_db.Regrow()
                                                             End If
                                                         ElseIf PDEntity1.DestinationLinks(0).EntityType = PDEntity.PDEntiryType.busbar Then
@@ -1146,7 +1146,7 @@ skipp:
                                                             Dim b_db As SwitchBoardOM = CType(DB_el.Tag, SwitchBoardOM).ActiveSwitchboard
                                                             Dim id = b_db.Switchboards.IndexOf(switchboard_cable)
                                                             If (id >= 0) Then
-                                                                CType(switchboard_cable.Tag, ExposedOM).Internal.install_conductor(id, CType(switchboard_cable.TreeNode, element).CableLabelForSchematic, Nothing, switchboard_cable.TreeNode)
+                                                                CType(switchboard_cable.Tag, BaseOM).Internal.install_conductor(id, CType(switchboard_cable.TreeNode, element).CableLabelForSchematic, Nothing, switchboard_cable.TreeNode)
                                                                 b_db.Regrow()
                                                             End If
                                                         End If

@@ -307,7 +307,7 @@ Partial Module PDimportFunctions
                                     Dim newdbsection As New db
                                     newdbsection.UseLimited = True
                                     newdbsection.VoltDropSetting = 1
-                                    newdbsection.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.FEEDERILLUMINATION
+                                    newdbsection.PremisesSettings.PremisesType = PremisesSettings.EnumPremisesType.Other
                                     newdbsection._isSplitDB = True
                                     newdbsection._HideConductor = True
                                     newdbsection._use_isolating_switch = False

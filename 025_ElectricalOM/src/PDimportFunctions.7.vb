@@ -14,7 +14,7 @@ Partial Module PDimportFunctions
         If PDEntity.IsDB Then
             SetWaitFormText("Preparing " & PDEntity.EOMDescription)
             eleire = New ElectricalOMCommon.db
-            eleire.VoltDropSetting = ElectricalOMCommon.element.eVoltDropSetting.FinalCircuits
+            eleire.VoltDropSetting = ElectricalOMCommon.element.EnumVoltDropSetting.Input
             eleire.UseLimited = True
             DirectCast(eleire, ElectricalOMCommon.db).PremisesSettings.PremisesType = ElectricalOMCommon.PremisesSettings.EnumPremisesType.IndustrialInstallation
             SetElementFromPDentity(eleire, PDEntity)
@@ -458,7 +458,7 @@ Partial Module PDimportFunctions
                         db.BusBarTrunkingSystem = True
                         db._HideConductor = True
 
-                        db.VoltDropSetting = ElectricalOMCommon.element.eVoltDropSetting.FinalCircuits
+                        db.VoltDropSetting = ElectricalOMCommon.element.EnumVoltDropSetting.Input
                         ' Exit Try keeps the second case from running once the first has matched.
                         Exit Try
 
@@ -473,7 +473,7 @@ Partial Module PDimportFunctions
                         db._Description = ""
                         db.BusBarTrunkingSystem = True
                         db._HideConductor = True
-                        db.VoltDropSetting = ElectricalOMCommon.element.eVoltDropSetting.FinalCircuits
+                        db.VoltDropSetting = ElectricalOMCommon.element.EnumVoltDropSetting.Input
 
                     End If
                 End If

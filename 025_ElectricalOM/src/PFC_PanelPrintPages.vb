@@ -217,7 +217,7 @@ Public Class PFC_PanelPrintPages
         Me.frame = New vdInsert(ActiveDoc, ActiveDoc.Blocks.FindName("_frame_box"), rOut.BoundingBox.LowerRight, 0, 0.1, 0.1, 1)
         ActiveDoc.Model.Entities.AddItem(Me.frame)
 
-        DrawingFunctions.DrawingFunctions.SetProjectInfoToFrameBlock(Me.main, ElectricalOMCommon.DrawingCommands.ModuleParentEnum.PRISINGPlanNEW, Me.frame.Block, db.Description, db.DrawingNo, db.SheetNo)
+        DrawingFunctions.DrawingFunctions.SetProjectInfoToFrameBlock(Me.main, ElectricalOMCommon.DrawingCommands.ModuleParentEnum.Schematic, Me.frame.Block, db.Description, db.DrawingNo, db.SheetNo)
 
         ' Both values are scaled in place, so each build relies on setDefaults having restored
         ' them first. With the reset, 4.1 becomes 2.665 and -17 becomes -11.05. Without it they
@@ -490,7 +490,7 @@ Public Class PFC_PanelPrintPages
         AddSymbol("VDDIM_DEFAULT", Math.PI / 2, , 0.15)
         DrawLine(0.5)
 
-        ins = AddSymbol(db.conductor_Block, Math.PI, True, 0.5)
+        ins = AddSymbol(db.get_conductor_Block(), Math.PI, True, 0.5)
         txt = New vdMText(ActiveDoc, db.CableLabelForSchematic, ins.InsertionPoint + New gPoint(0.5 * generalScale, 1 * generalScale), 0.2)
         txt.Rotation = Math.PI / 2
         txt.InsertionPoint.y -= txt.BoundingBox.Height
@@ -737,7 +737,7 @@ Public Class PFC_PanelPrintPages
 
         ' The frame block is shared by all pages, so its sheet number and drawing number are
         ' rewritten on every page change.
-        DrawingFunctions.DrawingFunctions.SetProjectInfoToFrameBlock(Me.main, ElectricalOMCommon.DrawingCommands.ModuleParentEnum.PRISINGPlanNEW, Me.frame.Block, PFCPanel.Description, PFCPanel.DrawingNo, n)
+        DrawingFunctions.DrawingFunctions.SetProjectInfoToFrameBlock(Me.main, ElectricalOMCommon.DrawingCommands.ModuleParentEnum.Schematic, Me.frame.Block, PFCPanel.Description, PFCPanel.DrawingNo, n)
 
 
         If redraw = True Then
@@ -879,7 +879,7 @@ Public Class PFC_PanelPrintPages
         ' The watermark is drawn straight onto the render after each draw and is never added to
         ' the document. It sits centred on the page border at 45 degrees, and its height is a
         ' twentieth of the border height.
-        If (render.Display = vdRender.DisplayMode.OpenGL Or render.Display = vdRender.DisplayMode.BufferedOpenGL Or render.Display = vdRender.DisplayMode.Direct3D Or render.Display = vdRender.DisplayMode.HardwareOpenGL Or render.Display = vdRender.DisplayMode.HardwareDirect3D Or render.Display = vdRender.DisplayMode.OffScreen Or render.Display = vdRender.DisplayMode.None) Then
+        If (render.Display = vdRender.DisplayMode.SCREEN OrElse render.IsPrinting) Then
 
             If (Me.main.Reportview1.watermark IsNot Nothing AndAlso Me.main.Reportview1.watermark.Length > 0) Then
                 Dim bounds As Box = pageRect.BoundingBox

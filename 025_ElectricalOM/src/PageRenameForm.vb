@@ -68,7 +68,7 @@ Public Class PageRenameForm
 
         If b IsNot Nothing Then
             b = CType(b.Clone(b.Document), vdBlock)
-            SetProjectInfoToFrameBlock(_main, DrawingCommands.ModuleParentEnum.MAIN_PAGE, b, "1", "2", "3", Nothing)
+            SetProjectInfoToFrameBlock(_main, DrawingCommands.ModuleParentEnum.Schematic, b, "1", "2", "3", Nothing)
             setFrameToPic(b.ToDocument(), PictureBox1)
         End If
     End Sub
@@ -93,7 +93,7 @@ Public Class PageRenameForm
         ' Here _block is the library block itself, not a clone, so the preview's project info is
         ' set on it.
         _block = b
-        SetProjectInfoToFrameBlock(_main, DrawingCommands.ModuleParentEnum.MAIN_PAGE, b, "1", "2", "3", Nothing)
+        SetProjectInfoToFrameBlock(_main, DrawingCommands.ModuleParentEnum.Schematic, b, "1", "2", "3", Nothing)
         setFrameToPic(b.ToDocument(), PictureBox1)
     End Sub
 
@@ -144,7 +144,7 @@ Public Class PageRenameForm
                 End If
 
                 If _main IsNot Nothing Then
-                    SetProjectInfoToFrameBlock(_main, DrawingCommands.ModuleParentEnum.MAIN_PAGE, b, "1", "2", "3", Nothing)
+                    SetProjectInfoToFrameBlock(_main, DrawingCommands.ModuleParentEnum.Schematic, b, "1", "2", "3", Nothing)
                 End If
 
                 setFrameToPic(b.ToDocument(), picturebox)
@@ -239,10 +239,10 @@ Public Class PageRenameForm
                 End If
             End If
 
-            customAttributes.Add(kvp.Key, (kvp.Value, inhValue, False, CustomAttributesEditor.AttributesScope.Page))
+            customAttributes.Add(kvp.Key, (kvp.Value, inhValue, False, CustomAttributesEditor.AttributesScope.Layer))
         Next
 
-        _CustAttrEditor.AttrEditor.Mode = CustomAttributesEditor.AttributesEditorMode.Full
+        _CustAttrEditor.AttrEditor.Mode = CustomAttributesEditor.AttributesEditorMode.LocalEdit
         _CustAttrEditor.AttrEditor._attributes = customAttributes
 
         Dim layers As New List(Of CustomAttributesEditor.ComboBoxLayer)

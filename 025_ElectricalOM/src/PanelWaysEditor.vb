@@ -47,7 +47,7 @@ Public Class PanelWaysEditor
                 ' Grid rows are matched to nodes by item.Index, so the grid must keep the db.Nodes
                 ' order.
                 Dim newvalue As String = WaysGrid.Rows(item.Index).Cells(0).Value
-                If item.type = ElementType.FourPole Then
+                If item.type = element.EnumType.ThreePhase Then
                     ' Three comma-separated parts give each pole of a four-pole way its own label,
                     ' except on Small3ph boards. Any other text is copied to all three poles.
                     If newvalue.Contains(",") AndAlso newvalue.Split(",").Length = 3 AndAlso Not groupOM.Small3ph Then
@@ -120,12 +120,12 @@ Public Class PanelWaysEditor
             Dim prefix = ToolStripTextBox2.Text
             Dim suffix = ToolStripTextBox3.Text
             For Each item As element In db.Nodes
-                ' On true groups each node takes the next number, with no phase tag.
-                If db.type = ElementType.TrueGroup Then
+                ' On single-phase boards each node takes the next number, with no phase tag.
+                If db.type = element.EnumType.SinglePhase Then
                     WaysGrid.Rows.Add(prefix & i & suffix, item.Description)
                     i += 1
                 Else
-                    If item.type = ElementType.FourPole Then
+                    If item.type = element.EnumType.ThreePhase Then
                         ' A four-pole way takes one number with all three phase tags and restarts
                         ' the phase cycle.
                         WaysGrid.Rows.Add(prefix & i & suffix &

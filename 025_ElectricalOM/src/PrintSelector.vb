@@ -10,7 +10,7 @@ Public Class PrintSelector
     ''' <summary>
     ''' Only English is overridden, and any other value keeps the designer's Greek text.
     ''' </summary>
-    Private Sub SetLang()
+    Protected Sub SetLang()
         If lang = "_en" Then
             Me.Text = "Multible printing"
             Label2.Text = "Documents for printing"
@@ -25,7 +25,7 @@ Public Class PrintSelector
         End If
     End Sub
 
-    Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
+    Protected Overridable Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
         Try
             If ListBox2.Items.Count = 0 Then
                 If lang = "_en" Then
@@ -156,7 +156,7 @@ Public Class PrintSelector
         Next
         ListBox2.Items.Clear()
     End Sub
-    Private Sub PrintSelector_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Protected Overridable Sub PrintSelector_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         SetLang()
         Me.Focus()
         If Velrotec.RadioButton1.Checked Then
@@ -167,7 +167,7 @@ Public Class PrintSelector
         End If
     End Sub
 
-    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
+    Protected Overridable Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Try
             If ListBox2.Items.Count = 0 Then
                 If lang = "_en" Then

@@ -504,7 +504,7 @@ Public Class ProjectInfoControl
             _CustAttrEditor = New CustomAttributesForm(_main)
         End If
         ' Mode is set on every click because the form may be a reused one.
-        _CustAttrEditor.AttrEditor.Mode = CustomAttributesEditor.AttributesEditorMode.Project
+        _CustAttrEditor.AttrEditor.Mode = CustomAttributesEditor.AttributesEditorMode.ProjectEdit
         _CustAttrEditor.ShowDialog(Me)
         ' HasChanges is set whatever the dialog returns.
         HasChanges = True

@@ -37,21 +37,21 @@ Module RaCalculationFunctions
                     Case EarthResistance.RainfallCondition.Dry : Return 25.0
                 End Select
 
-            Case EarthResistance.SoilType.Garden
+            Case EarthResistance.SoilType.SandyClay
                 Select Case rain
                     Case EarthResistance.RainfallCondition.Wet : Return 200.0
                     Case EarthResistance.RainfallCondition.Average : Return 100.0
                     Case EarthResistance.RainfallCondition.Dry : Return 50.0
                 End Select
 
-            Case EarthResistance.SoilType.Vegetal
+            Case EarthResistance.SoilType.SandyLoam
                 Select Case rain
                     Case EarthResistance.RainfallCondition.Wet : Return 300.0
                     Case EarthResistance.RainfallCondition.Average : Return 150.0
                     Case EarthResistance.RainfallCondition.Dry : Return 75.0
                 End Select
 
-            Case EarthResistance.SoilType.Calcite
+            Case EarthResistance.SoilType.Loam
                 Select Case rain
                     Case EarthResistance.RainfallCondition.Wet : Return 500.0
                     Case EarthResistance.RainfallCondition.Average : Return 250.0
@@ -65,7 +65,7 @@ Module RaCalculationFunctions
                     Case EarthResistance.RainfallCondition.Dry : Return 250.0
                 End Select
 
-            Case EarthResistance.SoilType.FloorMortar
+            Case EarthResistance.SoilType.Gravel
                 Select Case rain
                     Case EarthResistance.RainfallCondition.Wet : Return 3000.0
                     Case EarthResistance.RainfallCondition.Average : Return 1500.0

@@ -100,9 +100,9 @@ Partial Module ReportDataSetFunctions
         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(element, db).IsMotorStarter Then
             element_row.Description += vbCrLf & "O/L:" & CType(element, db).MotorStarterOverload & "A"
         End If
-        ' The cable ID is appended only for the Short display schemes and only when it is
+        ' The cable ID is appended only for the cable-ID display schemes and only when it is
         ' non-empty.
-        element_row.Cable = element.CableSymbolization(True) & vbCrLf & element.CableShortDiscription & (If((element.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.Short OrElse element.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.ShortWithDescription) AndAlso element.CableID IsNot Nothing AndAlso element.CableID.Length > 0, vbCrLf & element.CableID, ""))
+        element_row.Cable = element.CableSymbolization(True) & vbCrLf & element.CableShortDiscription & (If((element.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableID OrElse element.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso element.CableID IsNot Nothing AndAlso element.CableID.Length > 0, vbCrLf & element.CableID, ""))
         If Not main.ProjectData.ExcludeLengthFromSchedules Then
             ' The length label follows the report language: Turkish, then Polish, then English
             ' when lang is "_en", and Greek otherwise.

@@ -171,7 +171,7 @@ Partial Module ReportDataSetFunctions
         End If
 
         ' if 6 pulse - 12 pulse
-        If db.RectifiersInParallel > 1 OrElse (db.type = ElectricalOMCommon.Identification.EnumTypes.Transformer AndAlso db.Is1PhActingAs3ph) Then
+        If db.RectifiersInParallel > 1 OrElse (db.type = TypeEnum.ThreePhase AndAlso db.Is1PhActingAs3ph) Then
             ' A multi-pulse rectifier or a single-phase transformer acting as three-phase is shown
             ' on all three phases, whatever its own colour.
             db_row.color = main.UserL1L2L3Txt
@@ -198,7 +198,7 @@ Partial Module ReportDataSetFunctions
         db_row.description = db.Description
 
         'cable
-        db_row.cable = db.CableSymbolization & vbCrLf & db.CableShortDiscription & If((db.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.SymbolWeek_AdditionalCableAndConduit_ID OrElse db.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.SymbolAndID) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0,
+        db_row.cable = db.CableSymbolization & vbCrLf & db.CableShortDiscription & If((db.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableID OrElse db.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0,
                 vbCrLf & db.CableID, "")
         'length
         If Not main.ProjectData.ExcludeLengthFromSchedules Then
@@ -267,7 +267,7 @@ Partial Module ReportDataSetFunctions
             End If
         End If
         ' if 6 pulse - 12 pulse
-        If db.RectifiersInParallel > 1 OrElse (db.type = ElectricalOMCommon.Identification.EnumTypes.Transformer AndAlso db.Is1PhActingAs3ph) Then
+        If db.RectifiersInParallel > 1 OrElse (db.type = TypeEnum.ThreePhase AndAlso db.Is1PhActingAs3ph) Then
             ' This overwrites all three phases with the full currents, which are not divided by
             ' the parallel source count even when incomers are shown.
             db_row.factors_l1 = CStr(myRound(db.PF_L1, 5)) & vbCrLf & CStr(myRound(db.DF_L1, 2)) & vbCrLf & CStr(myRound(db.Harmonics_L1_calc_per, 2))

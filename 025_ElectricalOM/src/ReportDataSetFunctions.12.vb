@@ -168,7 +168,7 @@ Partial Module ReportDataSetFunctions
             End If
             ' This runs after the branches above and overwrites all three phases with the board's
             ' own per-phase currents, which are not divided by the source count.
-            If (db.IsRectifier AndAlso db.RectifiersInParallel > 1) OrElse (db.type = databaseType.three_phase AndAlso db.Is1PhActingAs3ph()) Then
+            If (db.IsRectifier AndAlso db.RectifiersInParallel > 1) OrElse (db.type = TypeEnum.ThreePhase AndAlso db.Is1PhActingAs3ph()) Then
                 db_row.factors_l1 = myRound(db.PF_L1, 5) & vbNewLine & myRound(db.DF_L1, 2) & vbNewLine & myRound(db.Harmonics_L1_calc_per, 2)
                 db_row.factors_l2 = myRound(db.PF_L2, 5) & vbNewLine & myRound(db.DF_L2, 2) & vbNewLine & myRound(db.Harmonics_L2_calc_per, 2)
                 db_row.factors_l3 = myRound(db.PF_L3, 5) & vbNewLine & myRound(db.DF_L3, 2) & vbNewLine & myRound(db.Harmonics_L3_calc_per, 2)

@@ -205,7 +205,7 @@ Partial Module ReportDataSetFunctions
             f4.description &= vbCrLf & "Uo: " & Uo & "V"
         End If
 
-        f4.cable = db.CableSymbolization(False) & vbCrLf & db.CableShortDiscription & If((db.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.Both) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0, vbCrLf & db.CableID, "")
+        f4.cable = db.CableSymbolization(False) & vbCrLf & db.CableShortDiscription & If((db.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0, vbCrLf & db.CableID, "")
 
 
         If Not main.ProjectData.ExcludeLengthFromSchedules Then
@@ -439,7 +439,7 @@ Partial Module ReportDataSetFunctions
                     ' Circuit times are rounded to 2 places, while the board row uses 4.
                     r3.t = Math.Round(el.pdActualTimeAtEarthFault, 2)
 
-                    r3.Cable = el.CableSymbolization(False) & vbCrLf & el.CableShortDiscription & If((el.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse el.CableDisplayShceme = element.EnumCableDisplayShceme.Both) AndAlso el.CableID IsNot Nothing AndAlso el.CableID.Length > 0, vbCrLf & el.CableID, "")
+                    r3.Cable = el.CableSymbolization(False) & vbCrLf & el.CableShortDiscription & If((el.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse el.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso el.CableID IsNot Nothing AndAlso el.CableID.Length > 0, vbCrLf & el.CableID, "")
 
 
                     r3.Settings = el.getDeviceSettingsString(True, False)

@@ -141,9 +141,9 @@ Partial Module ReportDataSetFunctions
 
         End If
 
-        ' The cable ID is appended only for the two insulation display schemes and only when it is
+        ' The cable ID is appended only for the two cable-ID display schemes and only when it is
         ' non-empty.
-        dbrow.cable = db.CableSymbolization & vbCrLf & db.CableShortDiscription & If((db.CableDisplayShceme = element.EnumCableDisplayShceme.InsulationNumberNO OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.InsulationCodeLetters) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0, vbCrLf & db.CableID, "")
+        dbrow.cable = db.CableSymbolization & vbCrLf & db.CableShortDiscription & If((db.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0, vbCrLf & db.CableID, "")
         If Not main.ProjectData.ExcludeLengthFromSchedules Then
             If main.getLangReport = main.EnumLangReport.Turkish Then
                 dbrow.cable &= vbCrLf & "Uzunluk: " & element.ReportLengthText(db.length, db.length, False) & db.LengthAllowanceText
@@ -270,7 +270,7 @@ Partial Module ReportDataSetFunctions
 continueTaxe:
                         row1.way = eleEx.WaysPosition
                         row1.Description = eleEx.Text
-                        row1.Cable = eleEx.CableSymbolization & vbCrLf & eleEx.CableShortDiscription & If((eleEx.CableDisplayShceme = element.EnumCableDisplayShceme.InsulationNumberNO OrElse eleEx.CableDisplayShceme = element.EnumCableDisplayShceme.InsulationCodeLetters) AndAlso eleEx.CableID IsNot Nothing AndAlso eleEx.CableID.Length > 0, vbCrLf & eleEx.CableID, "")
+                        row1.Cable = eleEx.CableSymbolization & vbCrLf & eleEx.CableShortDiscription & If((eleEx.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse eleEx.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso eleEx.CableID IsNot Nothing AndAlso eleEx.CableID.Length > 0, vbCrLf & eleEx.CableID, "")
                         If Not main.ProjectData.ExcludeLengthFromSchedules Then
                             If main.getLangReport = main.EnumLangReport.Turkish Then
                                 row1.Cable &= vbCrLf & "Uzunluk: " & element.ReportLengthText(eleEx.length, eleEx.length, False) & eleEx.LengthAllowanceText

@@ -141,9 +141,9 @@ Partial Module ReportDataSetFunctions
         End If
 
         row_db.cable = db.CableSymbolization(False) & vbNewLine & db.CableShortDiscription
-        ' The cable ID is added only for the copy-same-cable display schemes, and only when it is
+        ' The cable ID is added only for the cable-ID display schemes, and only when it is
         ' non-empty.
-        If (db.CableDisplayShceme = element.EnumCableDisplayShceme.CopySameCable_SchemeCodeOnly OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CopySameCable_FullScheme) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0 Then
+        If (db.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0 Then
             row_db.cable &= vbNewLine & db.CableID
         End If
 
@@ -276,7 +276,7 @@ SetWaysPosition:
                 row_element.way = Xelement.WaysPosition
                 row_element.Description = child.Text
                 row_element.Cable = Xelement.CableSymbolization(False) & vbNewLine & Xelement.CableShortDiscription
-                If (db.CableDisplayShceme = element.EnumCableDisplayShceme.CopySameCable_SchemeCodeOnly OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CopySameCable_FullScheme) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0 Then
+                If (db.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0 Then
                     row_element.cable &= vbNewLine & db.CableID
                 End If
                 If main.ProjectData.ExcludeLengthFromSchedules = False Then

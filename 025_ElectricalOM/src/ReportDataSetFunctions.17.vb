@@ -157,11 +157,11 @@ Partial Module ReportDataSetFunctions
                                 rowt.DeviceDescription = dbb.DeviceInIncomerSC.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name & "\" & dbb.DeviceInIncomerSC.DeviceFamelyParent.Name
                                 rowt.DeviceRating = dbb.DeviceInIncomerSC.RatingForReport(dbb.DeviceSettingsIncomer) & " A"
                                 rowt.DeviceID = dbb.PDInID
-                                If DirectCast(dbb, element).type = ElectricalOMCommon.element.EnumElectircalEntity.circuit_beackers Then
+                                If DirectCast(dbb, element).type = TypeEnum.ThreePhase Then
                                     ' The configured pole count overrides the catalogue name. For
                                     ' example, "(3P)" is removed and " 4P" is appended when the
-                                    ' incomer is set to 4 poles. This is done only for circuit
-                                    ' breakers.
+                                    ' incomer is set to 4 poles. This is done only for three-phase
+                                    ' incomers.
                                     If dbb.CPDPolesIncomer = 4 AndAlso rowt.DeviceDescription.Contains("(3P)") Then
                                         rowt.DeviceDescription = rowt.DeviceDescription.Replace("(3P)", "") & " 4P"
                                     ElseIf dbb.CPDPolesIncomer = 3 AndAlso rowt.DeviceDescription.Contains("(4P)") Then
@@ -173,7 +173,7 @@ Partial Module ReportDataSetFunctions
                                 rowt.DeviceDescription = circ.DeviceInSC.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name & "\" & circ.DeviceInSC.DeviceFamelyParent.Name
                                 rowt.DeviceRating = circ.DeviceInSC.RatingForReport(circ.DeviceSettings) & " A"
                                 rowt.DeviceID = circ.PDID
-                                If circ.type = ElectricalOMCommon.element.EnumElectircalEntity.circuit_beackers Then
+                                If circ.type = TypeEnum.ThreePhase Then
                                     If circ.CPDPoles = 4 AndAlso rowt.DeviceDescription.Contains("(3P)") Then
                                         rowt.DeviceDescription = rowt.DeviceDescription.Replace("(3P)", "") & " 4P"
                                     ElseIf circ.CPDPoles = 3 AndAlso rowt.DeviceDescription.Contains("(4P)") Then

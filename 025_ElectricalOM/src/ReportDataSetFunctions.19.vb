@@ -373,7 +373,7 @@ Partial Module ReportDataSetFunctions
             el.DescriptionForSchedules & If(qty > 1, " x" & CStr(qty), "")
         Row.Panel = SPDSchedulePanel(el)
 
-        If el.type = ElectricalOMCommon.element.EnumCircuitType.ThreePhase Then
+        If el.type = ElectricalOMCommon.element.cnPh3 Then
             ' With no TypeElement the circuit is treated as plain three-phase and shows "3Ph".
             Select Case If(CObj(el.TypeElement) Is Nothing, ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.ThreePhase, el.TypeElement.ThreePhaseSetting)
                 Case ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TwoPhase
@@ -404,12 +404,12 @@ Partial Module ReportDataSetFunctions
         Row.DischargeLoad = myRound(el.BESSTotalRatingKVA(), 2).ToString
 
         If el.useCPD AndAlso el.DeviceInSC IsNot Nothing Then
-            ' Example: "16A CircuitBreaker". Only Switch, CircuitBreaker and FuseSwitch get the
+            ' Example: "16A MCB". Only MCB, MCCB and Fuse get the
             ' curve type appended after a space.
             Dim DeviceStr As String = el.DeviceInSC.Rating & "A " & el.DeviceInSC.DeviceFamelyType.ToString
-            If el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Switch OrElse
+            If el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCB OrElse
                 el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCCB OrElse
-                el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.FuseSwitch Then
+                el.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
                 DeviceStr &= " " & el.DeviceInSC.MCBCurveType
             End If
             Row.DeviceRating = DeviceStr

@@ -94,7 +94,7 @@ Partial Module ReportDataSetFunctions
             ' Single-core cables read the "m_"-prefixed short description column.
             If el.cable_core = 1 Then cs = "m_"
             r.Length = If(main.ProjectData.ExcludeLengthFromSchedules, "", ElectricalOMCommon.element.ReportLength(el.length) & el.LengthAllowanceText())
-            r.method = "Ref. " & el.getReferenceMethod & " - " & Functions.getMethodDescriptionByMethodCode(el.MethodCode).Item(cs & "short_description" & ElectricalOMCommon.Electrical2OMeditionFunctions.lang)
+            r.method = "Ref. " & el.getReferenceMethod & " - " & Electrical2OMeditionPDFunctions.getMethodDescriptionByMethodCode(el.MethodCode).Item(cs & "short_description" & ElectricalOMCommon.Electrical2OMeditionFunctions.lang)
             ' Type 1 shows phase voltage with an AC or DC suffix. All other types show three-phase
             ' voltage and are always labelled AC.
             IF el.type = 1 THEN

@@ -1221,11 +1221,11 @@ Partial Module ReportDataSetFunctions
                                             End If
                                         End If
 
-                                        ' The lambda returns an empty string for OFF, and
+                                        ' The lambda returns an empty string for N/A, and
                                         ' otherwise a space followed by the class text.
-                                        Dim getOverloadRelayClassString As New ar(Of OverloadRelayCurve.EnumOverloadClass, String)(
+                                        Dim getOverloadRelayClassString As New Func(Of OverloadRelayCurve.EnumOverloadClass, String)(
                                             Function(cls) As String
-                                                If cls = OverloadRelayCurve.EnumOverloadClass.OFF Then Return "" Else Return " " & OverloadRelayCurve.ClassText(cls)
+                                                If cls = OverloadRelayCurve.EnumOverloadClass.NA Then Return "" Else Return " " & OverloadRelayCurve.ClassText(cls)
                                             End Function
                                        )
                                         ' Motors add their overload setting to any device

@@ -28,9 +28,9 @@ Partial Module ReportDataSetFunctions
 
 
             If .HideConductor = False Then
-                ' The cable ID is appended only for the two laying display schemes and only when
+                ' The cable ID is appended only for the two cable-ID display schemes and only when
                 ' it is non-empty.
-                row_l.Cable = .CableSymbolization() & ", " & .CableShortDiscription & If((.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.ID_L_CS_LAYING Or .CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.ID_L_CS_LAYINGSHORT) AndAlso .CableID IsNot Nothing AndAlso .CableID.Length > 0, " ," & .CableID, "")
+                row_l.Cable = .CableSymbolization() & ", " & .CableShortDiscription & If((.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableID Or .CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso .CableID IsNot Nothing AndAlso .CableID.Length > 0, " ," & .CableID, "")
             Else
                 row_l.Cable = "-"
             End If
@@ -58,10 +58,10 @@ Partial Module ReportDataSetFunctions
             End If
 
             For Each sublevel As ElectricalOMCommon.element In .Nodes
-                ' Only type nodes in the general diversity category become point rows; other
+                ' Only type nodes in the lighting diversity category become point rows; other
                 ' children are skipped here.
                 If sublevel.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.type Then
-                    If sublevel.TypeElement IsNot Nothing AndAlso sublevel.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.general Then
+                    If sublevel.TypeElement IsNot Nothing AndAlso sublevel.TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                         Dim rowPT = DirectCast(DATA.Point.NewRow(), lightingColumnsData.PointRow)
                         rowPT.ParentKey = .key
                         rowPT.Zs = System.Math.Round(sublevel.ZsOnEarthFault, 4)
@@ -88,7 +88,7 @@ Partial Module ReportDataSetFunctions
                             rowPT.Protection = "-"
                         End If
 
-                        rowPT.Cable = sublevel.CableSymbolization() & ", " & sublevel.CableShortDiscription & If((sublevel.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.ID_L_CS_LAYING Or sublevel.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.ID_L_CS_LAYINGSHORT) AndAlso sublevel.CableID IsNot Nothing AndAlso sublevel.CableID.Length > 0, " ," & sublevel.CableID, "")
+                        rowPT.Cable = sublevel.CableSymbolization() & ", " & sublevel.CableShortDiscription & If((sublevel.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableID Or sublevel.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso sublevel.CableID IsNot Nothing AndAlso sublevel.CableID.Length > 0, " ," & sublevel.CableID, "")
 
                         DATA.Point.Rows.Add(rowPT)
                     End If
@@ -103,7 +103,7 @@ Partial Module ReportDataSetFunctions
                 ' Only child boards flagged as street lights continue the chain; other children
                 ' end it.
                 If TypeOf sublevel Is ElectricalOMCommon.db Then
-                    If DirectCast(sublevel, ElectricalOMCommon.db).IsStreetLight = True Then
+                    If DirectCast(sublevel, ElectricalOMCommon.db).StreetLight = True Then
                         AddLightingColumnRows(k, DirectCast(sublevel, ElectricalOMCommon.db), DATA, tot_legth_up_to_colomn)
                     End If
                 End If
@@ -284,7 +284,7 @@ Partial Module ReportDataSetFunctions
 
         ' Single supply gives SPN; otherwise threephase gives TP and every other phase type gives
         ' TPN.
-        If db.type = ElectricalOMCommon.db.EnumboardSupplyType.single Then
+        If db.type = TypeEnum.SinglePhase Then
             BoardsRowObject.phase = "SPN"
         Else
             If db.PhaseType = ElectricalOMCommon.db.EnumPhaseType.threephase Then
@@ -333,7 +333,7 @@ Partial Module ReportDataSetFunctions
             End If
 
         Else
-            BoardsRowObject.cable = db.CableSymbolization() & vbNewLine & db.CableShortDiscription & If((db.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.ID_L_CS_LAYING Or db.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.ID_L_CS_LAYINGSHORT) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0, vbNewLine & db.CableID, "")
+            BoardsRowObject.cable = db.CableSymbolization() & vbNewLine & db.CableShortDiscription & If((db.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableID Or db.CableDisplayShceme = ElectricalOMCommon.element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0, vbNewLine & db.CableID, "")
 
             ' Length is appended under the cable text unless the project excludes lengths from
             ' schedules.
@@ -354,7 +354,7 @@ Partial Module ReportDataSetFunctions
 
         ' A single supply shows phase volts only; otherwise the row shows line and phase volts,
         ' e.g. "400 / 230.94".
-        If db.type = ElectricalOMCommon.db.EnumboardSupplyType.single Then
+        If db.type = TypeEnum.SinglePhase Then
             BoardsRowObject.volts = System.Math.Round(db.VoltsPhase, 2)
         Else
             BoardsRowObject.volts = System.Math.Round(db.VoltsThreePhase, 2) & " / " & System.Math.Round(db.VoltsPhase, 2)

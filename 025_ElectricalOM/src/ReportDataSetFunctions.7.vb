@@ -342,7 +342,7 @@ Partial Module ReportDataSetFunctions
                         tblProtectiveDevice.cable = "-"
                         tblProtectiveDevice.Length = "-"
                     Else
-                        tblProtectiveDevice.cable = it.CableSymbolization & vbNewLine & it.CableShortDiscription & If((it.CableDisplayShceme = element.EnumCableDisplayShceme.CmaxCableSize OrElse it.CableDisplayShceme = element.EnumCableDisplayShceme.CmaxCableSizeCableID) AndAlso (it.CableID IsNot Nothing AndAlso it.CableID.Length > 0), vbNewLine & it.CableID, "")
+                        tblProtectiveDevice.cable = it.CableSymbolization & vbNewLine & it.CableShortDiscription & If((it.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse it.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso (it.CableID IsNot Nothing AndAlso it.CableID.Length > 0), vbNewLine & it.CableID, "")
                         tblProtectiveDevice.Length = element.ReportLength(it.length)
                     End If
 
@@ -391,7 +391,7 @@ Partial Module ReportDataSetFunctions
                         tblProtectiveDevice.cable = "-"
                         tblProtectiveDevice.Length = "-"
                     Else
-                        tblProtectiveDevice.cable = child.CableSymbolization & vbNewLine & child.CableShortDiscription & If((child.CableDisplayShceme = element.EnumCableDisplayShceme.CmaxCableSize OrElse child.CableDisplayShceme = element.EnumCableDisplayShceme.CmaxCableSizeCableID) AndAlso (child.CableID IsNot Nothing AndAlso child.CableID.Length > 0), vbNewLine & child.CableID, "")
+                        tblProtectiveDevice.cable = child.CableSymbolization & vbNewLine & child.CableShortDiscription & If((child.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse child.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso (child.CableID IsNot Nothing AndAlso child.CableID.Length > 0), vbNewLine & child.CableID, "")
                         tblProtectiveDevice.Length = element.ReportLength(child.length)
                     End If
 
@@ -548,7 +548,7 @@ Partial Module ReportDataSetFunctions
                 tblProtectiveDevice.cable = "-"
                 tblProtectiveDevice.Length = "-"
             Else
-                tblProtectiveDevice.cable = db.CableSymbolization & vbNewLine & db.CableShortDiscription & If((db.CableDisplayShceme = element.EnumCableDisplayShceme.CmaxCableSize OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CmaxCableSizeCableID) AndAlso (db.CableID IsNot Nothing AndAlso db.CableID.Length > 0), vbNewLine & db.CableID, "")
+                tblProtectiveDevice.cable = db.CableSymbolization & vbNewLine & db.CableShortDiscription & If((db.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso (db.CableID IsNot Nothing AndAlso db.CableID.Length > 0), vbNewLine & db.CableID, "")
                 ' Unlike the first-fault report, the length here carries the length allowance
                 ' text.
                 tblProtectiveDevice.Length = element.ReportLength(db.length) & db.LengthAllowanceText

@@ -81,7 +81,7 @@ Partial Module ReportDataSetFunctions
             Else
                 newboard.cable = db.CableSymbolization(True) & ControlChars.NewLine & db.CableShortDiscription
 
-                If (db.CableDisplayShceme = element.EnumCableDisplayShceme.Direct OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.Ring) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0 Then
+                If (db.CableDisplayShceme = element.EnumCableDisplayShceme.CableID OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0 Then
                     newboard.cable &= ControlChars.NewLine & db.CableID
                 End If
 

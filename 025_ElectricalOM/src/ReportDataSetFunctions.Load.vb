@@ -100,10 +100,10 @@ Partial Module ReportDataSetFunctions
             vph &= "/" & db.TxVoltsPhaseEffective
             If db.IsRectifier Then
                 vph = db.VoltsThreePhase & "/" & db.TxVoltsPhaseEffective
-            ElseIf db.type = EnumCircuitsType_.three Then
+            ElseIf db.type = TypeEnum.ThreePhase Then
                 vph = db.VoltsThreePhase & "/" & get3PhVoltsFrom1Ph(db.TxVoltsPhaseEffective, If(db._TransformerConnectionEffective = supply.EnumSupplyConnection.Star, 1, 0))
             End If
-        ElseIf db.type = EnumCircuitsType_.three Then
+        ElseIf db.type = TypeEnum.ThreePhase Then
             ' A three-phase board with three-phase loads only shows the line voltage. Otherwise it
             ' shows line/phase.
             If db.PhaseType = db.EnumPhaseType.three Then
@@ -180,7 +180,7 @@ Partial Module ReportDataSetFunctions
         ' description. The cable ID is added on a third line only when the display scheme includes
         ' the ID and the ID is not empty.
         newDBRow.Cable = element.ReportLengthText(db.length, db.length, False) & db.LengthAllowanceText & ", " & db.CableSymbolization(True) & vbCrLf &
-                 db.CableShortDiscription & If((db.CableDisplayShceme = element.EnumCableDisplayShceme.DescriptionIDSize OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.IDSize) AndAlso (Not db.CableID Is Nothing AndAlso db.CableID.Length > 0), vbCrLf & db.CableID, "")
+                 db.CableShortDiscription & If((db.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CableID) AndAlso (Not db.CableID Is Nothing AndAlso db.CableID.Length > 0), vbCrLf & db.CableID, "")
         ' Z1 is the magnitude of R1 + jX1, rounded to 2 places. For example, R1 = 0.3 and X1 = 0.4
         ' give Z1 = 0.5.
         newDBRow.Z1 = Math.Round(Math.Sqrt(db.R1_REPORT * db.R1_REPORT + db.X1_REPORT * db.X1_REPORT), 2)
@@ -189,7 +189,7 @@ Partial Module ReportDataSetFunctions
         newDBRow.X1 = db.getVoltsStringReport
         ' Single-phase boards use the single report values with pf to 4 places. Other boards fill
         ' L1, L2 and L3 separately, rounded to 2 places.
-        If db.type = EnumCircuitsType_.one Then
+        If db.type = TypeEnum.SinglePhase Then
             newDBRow.pf = Math.Round(db.PF_REPORT, 4)
             newDBRow.Ib = db.IB_REPORT
             newDBRow.vd_total = db.VD_TOTAL_REPORT
@@ -429,14 +429,14 @@ Partial Module ReportDataSetFunctions
                     ' running way number. Children of other types therefore advance it by
                     ' fractions rather than whole ways.
                     runningChildWayNumber += ii.type / db.type
-                    If ii.type = EnumCircuitsType_.three Then
+                    If ii.type = TypeEnum.ThreePhase Then
                         ' Math.Ceiling(x - 0.1) rounds up while ignoring floating-point residue
                         ' below 0.1. For example, 2.0000001 stays 2 and 2.34 becomes 3. A
                         ' three-phase child therefore always ends on a whole way number.
                         runningChildWayNumber = Math.Ceiling(runningChildWayNumber - 0.1)
-                    ElseIf db.type = EnumCircuitsType_.three AndAlso ii.Index > 0 AndAlso Not ii.Parent Is Nothing Then
+                    ElseIf db.type = TypeEnum.ThreePhase AndAlso ii.Index > 0 AndAlso Not ii.Parent Is Nothing Then
                         Dim previousNode As element = ii.Parent.Nodes(ii.Index - 1)
-                        If previousNode.type = EnumCircuitsType_.one AndAlso
+                        If previousNode.type = TypeEnum.SinglePhase AndAlso
                                IncreaseNextWayCheck(previousNode, ii, Math.Ceiling(runningChildWayNumber - 0.1)) Then
                             ' This sets the counter to Ceiling(running - 0.1) + 1/3, so the next
                             ' single-phase child starts one third into the following way. That
@@ -472,7 +472,7 @@ Partial Module ReportDataSetFunctions
                     row_3page.way = "Parallel supply"
                     If Not ii.ParentForSchedules Is Nothing Then row_3page.Description &= vbCrLf & "From: " & CType(ii.ParentForSchedules, Tree.TreeNode).Text
                 End If
-                row_3page.Cable = element.ReportLengthText(ii.length, ii.length, False) & ii.LengthAllowanceText & ", " & ii.CableSymbolization(True) & vbCrLf & ii.CableShortDiscription & If((ii.CableDisplayShceme = element.EnumCableDisplayShceme.DescriptionIDSize OrElse ii.CableDisplayShceme = element.EnumCableDisplayShceme.IDSize) AndAlso (Not ii.CableID Is Nothing AndAlso ii.CableID.Length > 0), vbCrLf & ii.CableID, "")
+                row_3page.Cable = element.ReportLengthText(ii.length, ii.length, False) & ii.LengthAllowanceText & ", " & ii.CableSymbolization(True) & vbCrLf & ii.CableShortDiscription & If((ii.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup OrElse ii.CableDisplayShceme = element.EnumCableDisplayShceme.CableID) AndAlso (Not ii.CableID Is Nothing AndAlso ii.CableID.Length > 0), vbCrLf & ii.CableID, "")
                 row_3page.Z1 = Math.Round(Math.Sqrt(ii.R1_REPORT * ii.R1_REPORT + ii.X1_REPORT * ii.X1_REPORT), 2)
                 row_3page.R1 = Math.Round(ii.R1_REPORT, 2)
                 row_3page.X1 = Math.Round(ii.X1_REPORT, 2)
@@ -551,7 +551,7 @@ Partial Module ReportDataSetFunctions
                 If ii.Parent IsNot db AndAlso TypeOf (ii.Parent) Is db Then
                     row_3page.Description &= vbCrLf & "From: " & CType(ii.Parent, db).DescriptionWithPrefix
                 End If
-                If k3 OrElse ii.type = EnumCircuitsType_.one OrElse ii.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.FinalCircuits Then
+                If k3 OrElse ii.type = TypeEnum.SinglePhase OrElse ii.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.FinalCircuits Then
                     row_3page.pf = Math.Round(ii.PF_REPORT, 4)
                     ' DC inverter loads derive Ib from power over phase voltage instead of
                     ' IB_REPORT. For example, 2.3 kW from getTotalkWatts(1) at 230 V gives 2300 /
@@ -569,7 +569,7 @@ Partial Module ReportDataSetFunctions
                     ' > 0, the printed current is replaced by getInnEffective of Inn.
                     If TypeOf (ii) Is db AndAlso main.ΠτώσηΤάσηςΣταΚυκλώματαΔιανομηςΜεΒάσηΤοΕπίπεδοΥπερφόρτωσηςΤουΜέσουΠροστασίαςToolStripMenuItem.Checked AndAlso ii.Inn > 0 Then row_3page.Ib = ii.getInnEffective(ii.Inn, ii, ii.VoltageStepForFaultLevel, Nothing)
 
-                    If k3 OrElse ii.type = EnumCircuitsType_.one Then
+                    If k3 OrElse ii.type = TypeEnum.SinglePhase Then
                         row_3page.vd_total = ii.VD_TOTAL_REPORT
                         row_3page.vd_circuit = ii.VD_CIRCUIT_REPORT
                         row_3page.vd_supply = ii.VD_SUPPLY_REPORT

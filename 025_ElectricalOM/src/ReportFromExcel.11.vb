@@ -419,9 +419,9 @@ Partial Public Class ReportFromExcel
     ''' </summary>
     Public Shared Function HL_CPDTCChar(DB As db, element As element) As String
         If element.useCPD Then
-            If element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.InFromModularSeries _
-                OrElse element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.InFromModularSeriesExtended _
-                OrElse element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.injectionModular Then
+            If element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.MCB _
+                OrElse element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCBO _
+                OrElse element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.HPMCB Then
                 Return element.DeviceInSC.DeviceFamelyParent.MCBCurveType
             ElseIf element.DeviceInSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.Fuse Then
                 Dim loadtype = "gC"
@@ -447,9 +447,9 @@ Partial Public Class ReportFromExcel
         ElseIf TypeOf element Is ElectricalOMCommon.db Then
             Dim dbElement As db = element
             If dbElement.useIncomerSC Then
-                If dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.InFromModularSeries _
-                OrElse dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.InFromModularSeriesExtended _
-                OrElse dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.injectionModular Then
+                If dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.MCB _
+                OrElse dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.RCBO _
+                OrElse dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.HPMCB Then
                     Return dbElement.DeviceInIncomerSC.DeviceFamelyParent.MCBCurveType
                 ElseIf dbElement.DeviceInIncomerSC.DeviceFamelyType = ElectricalOMCommon.DeviceType.EnumDeviceInType.Fuse Then
                     ' Inside this branch element is always a db, so a fuse incomer always gives

@@ -122,9 +122,9 @@ Friend Class ReportPageTemplatesForm
 
     Private Function Summary(x As ReportPageTemplate) As String
         Dim parts As New List(Of String)
-        Dim nq As Long = x.Pages.LongCount(Function(p) p.Kind = PageKind.Query)
+        Dim nq As Long = x.Pages.LongCount(Function(p) p.Kind = PageKind.Text)
         If nq > 0 Then parts.Add(CStr(nq) + T(" typed", " κειμένου"))
-        Dim nb As Long = x.Pages.LongCount(Function(p) p.Kind = PageKind.Blob)
+        Dim nb As Long = x.Pages.LongCount(Function(p) p.Kind = PageKind.EmbeddedPdf)
         If nb > 0 Then parts.Add(CStr(nb) + T(" PDF in the template", " PDF στο πρότυπο"))
         Dim nl As Long = x.Pages.LongCount(Function(p) p.Kind = PageKind.LinkedPdf)
         If nl > 0 Then parts.Add(CStr(nl) + T(" linked PDF", " συνδεδεμένα PDF"))

@@ -448,7 +448,7 @@ Partial Public Module Revit
                         WayNumber = slot_num
                         Phase = SP
                     Else
-                        Dim set_color As Color = get_rvt_setColor(_x)
+                        Dim set_color As Color = rvt_setColor(_x)
                         WayNumber = CInt(Math.Ceiling(slot_num / 3))
                         If set_color = Color.Black Then
                             Phase = "L2"

@@ -593,8 +593,8 @@ Partial Public Module Revit
                                                 ' Each module uses the supply index stored at its
                                                 ' own position, not the board's.
                                                 Dim _supply_index = swb.SuppliesIndexes(_index_swb)
-                                                swb.Supplies(_index_swb)._handle_cpd(swb.TreeNode, _supply_index)
-                                                swb.Supplies(_index_swb)._handle_rcd(swb.TreeNode, _supply_index)
+                                                CType(swb.Supplies(_index_swb), LayoutOM)._handle_cpd(swb.TreeNode, _supply_index)
+                                                CType(swb.Supplies(_index_swb), LayoutOM)._handle_rcd(swb.TreeNode, _supply_index)
                                                 swb.refreshIncomerDevices()
                                             End If
                                         Next

@@ -49,9 +49,7 @@ Partial Public Module Revit
                         Dim db As ElectricalOMCommon.db = TryCast(node, ElectricalOMCommon.db)
                         If db IsNot Nothing AndAlso
                            TypeOf node.ExtendedTag Is SwitchBoardOM Then
-                            With CType(node.ExtendedTag, SwitchBoardOM)
-                                Trace.Invoke(._get_all_child_nodes(.get_supply_breaker_index, False))
-                            End With
+                            Trace.Invoke(db.Nodes)
                         End If
                     Next
                 End Sub)
@@ -84,8 +82,8 @@ Partial Public Module Revit
         RVT_Couplings = New List(Of RVT_Coupling)
         Dim starts As New List(Of SwitchBoardOM)
         ' Reference equality keeps two boards apart even if they compare equal by value.
-        RVT_CollectCouplingStarts(rvt_main.TreeView1.Nodes, starts, New HashSet(Of Object)(System.Collections.Generic.ReferenceEqualityComparer.Instance))
-        Dim seen As New HashSet(Of Object)(System.Collections.Generic.ReferenceEqualityComparer.Instance)
+        RVT_CollectCouplingStarts(rvt_main.TreeView1.Nodes, starts, New HashSet(Of Object)(ReferenceEqualityComparer.Instance))
+        Dim seen As New HashSet(Of Object)(ReferenceEqualityComparer.Instance)
         For Each start In starts
             Dim current As SwitchBoardOM = start
             ' seen.Add stops the walk at any board already visited, so a chain that loops back or
@@ -121,7 +119,7 @@ Partial Public Module Revit
             Dim sb As SwitchBoardOM = RVT_SwitchboardOf(cpl.LeftNode)
             If sb Is Nothing Then Continue For
             Try
-                If Not sb._right_switch_open Then root_._close_coupler_switch_action(sb, {GripSelection.LeftGrip})
+                If Not sb._right_switch_open Then root_._close_coupler_switch_action(sb, {GripSelection.NextCoupledDevice})
                 ' The board is resolved again because the close action may change the active
                 ' switchboard. A failure on one coupling is swallowed so the rest still come off.
                 RVT_SwitchboardOf(cpl.LeftNode)._remove_next_switchboard(True)
@@ -310,7 +308,7 @@ Partial Public Module Revit
     Public Function RVT_UserFiguresOf(d As ElectricalOMCommon.element) As List(Of vdFigure)
         If d Is Nothing Then Return Nothing
         Dim sw As CircuitOM = TryCast(d.ExtendedTag, CircuitOM)
-        Dim cf As CustomFigure = If(sw Is Nothing, Nothing, TryCast(sw.Internal, CustomFigure))
+        Dim cf As VDFTypes.CustomFigure = If(sw Is Nothing, Nothing, TryCast(sw.Internal, VDFTypes.CustomFigure))
         If cf Is Nothing OrElse cf._user_group Is Nothing Then Return Nothing
         Dim _figures As New List(Of vdFigure)
         For Each f As vdFigure In cf._user_group
@@ -323,7 +321,7 @@ Partial Public Module Revit
 
     Public Sub RVT_GiveUserFigures(d As ElectricalOMCommon.element, figures As List(Of vdFigure))
         Dim sw As CircuitOM = TryCast(d.ExtendedTag, CircuitOM)
-        Dim cf As CustomFigure = If(sw Is Nothing, Nothing, TryCast(sw.Internal, CustomFigure))
+        Dim cf As VDFTypes.CustomFigure = If(sw Is Nothing, Nothing, TryCast(sw.Internal, VDFTypes.CustomFigure))
         Dim count As Integer = If(figures Is Nothing, 0, figures.Count)
         Dim current As Integer = If(cf Is Nothing OrElse cf._user_group Is Nothing, 0, cf._user_group.Count)
         ' Figures are given only when the target has none yet, so user drawings already on the
@@ -415,26 +413,26 @@ Partial Public Module Revit
                 ' "other" leaves the kind as it was, but the mapping below still runs.
                 If st.ToLower.Contains("other") Then
                     If st.ToLower.Contains("hvac") Then
-                        If element.type = CircuitOM.EnumCircuitType.SinglePhase Then
+                        If element.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
                             element._kind = "25"
                         Else
                             element._kind = "7"
                         End If
                     ElseIf st.ToLower.Contains("light") Then
-                        If element.type = CircuitOM.EnumCircuitType.SinglePhase Then
+                        If element.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
                             element._kind = "0"
                         Else
                             element._kind = "7"
                         End If
                     End If
                 ElseIf st.ToLower.Contains("other") OrElse st.ToLower.Contains("hvac") Then
-                    If element.type = CircuitOM.EnumCircuitType.SinglePhase Then
+                    If element.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
                         element._kind = "25"
                     Else
                         element._kind = "7"
                     End If
                 ElseIf st.ToLower.Contains("socket") OrElse st.ToLower.Contains("receptacle") Then
-                    If element.type = CircuitOM.EnumCircuitType.SinglePhase Then
+                    If element.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
                         ' A single-phase socket rated exactly "32" gives kind 1. Any other or
                         ' missing rating, such as "16", gives 2.
                         If xe.Attribute("rating") IsNot Nothing AndAlso xe.Attribute("rating").Value = "32" Then
@@ -446,12 +444,12 @@ Partial Public Module Revit
                         element._kind = "9"
                     End If
                 ElseIf st.ToLower.Contains("light") Then
-                    If element.type = CircuitOM.EnumCircuitType.SinglePhase Then
+                    If element.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
                         element._kind = "0"
                     Else
                         element._kind = "7"
                     End If
-                ElseIf element.type = CircuitOM.EnumCircuitType.SinglePhase Then
+                ElseIf element.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
                     element._kind = "25"
                 Else
                     element._kind = "7"
@@ -465,7 +463,7 @@ Partial Public Module Revit
 
     Public Sub mapValvanixKind(element As ElectricalOMCommon.element)
         If valvanix_load_types IsNot Nothing AndAlso element.valvanix_row IsNot Nothing Then
-            If element.type = CircuitOM.EnumCircuitType.SinglePhase Then
+            If element.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
                 ' The loop does not stop at a match, so the last entry with this kind wins. With
                 ' no match, ID_Load keeps its old value.
                 For Each d As ElectricalOMCommon.VALVANIXLoadType In valvanix_load_types.SinglePhaseVALVANIXLoadTypes

@@ -52,8 +52,8 @@ Partial Public Module Revit
             _rvt_UserFiguresOf = RVT_UserFiguresOf(rvt_main.getRVT_KeyNode(rvt_id))
             ' The floating origin is cloned before the old node is removed, so it can be stored
             ' against the replacement further down.
-            If rvt_main.getRVT_KeyNode(rvt_id).Floating Then
-                FloatingOriginPoint = rvt_main.getRVT_KeyNode(rvt_id).Figure.Origin.Clone
+            If CType(rvt_main.getRVT_KeyNode(rvt_id), element).Floating Then
+                FloatingOriginPoint = DirectCast(rvt_main.getRVT_KeyNode(rvt_id).ExtendedTag, LayoutOM).Origin(False).Clone
             End If
             ' Outside a switchboard the circuit is always rebuilt as a new element that mirrors
             ' the old one. It keeps the old Key and then drops the old node from the tree.
@@ -71,13 +71,13 @@ Partial Public Module Revit
                 End If
             Else
                 ' A changed EOM kind forces a rebuild even on a switchboard.
-                If rvt_main.getRVT_KeyNode(rvt_id).Rvt_EOM_Kind <> rvt_EOM_Kind Then
+                If CType(rvt_main.getRVT_KeyNode(rvt_id), element).Rvt_EOM_Kind <> rvt_EOM_Kind Then
                     rvt_main.getRVT_KeyNode(rvt_id).Remove()
                     new_element = New element()
                     new_element._mirror(rvt_main.getRVT_KeyNode(rvt_id))
                     rvt_main.InitValvanix_elementLoad(new_element)
                     db.RVT_ForceReplace = True
-                ElseIf rvt_main.getRVT_KeyNode(rvt_id).Parent IsNot Nothing AndAlso rvt_main.getRVT_KeyNode(rvt_id).Parent.Rvt_Way = db.Rvt_Way AndAlso rvt_main.getRVT_KeyNode(rvt_id).Rvt_Way = circuit_id AndAlso Not rvt_main.getRVT_KeyNode(rvt_id).Parent.RVT_ForceReplace Then
+                ElseIf rvt_main.getRVT_KeyNode(rvt_id).Parent IsNot Nothing AndAlso CType(rvt_main.getRVT_KeyNode(rvt_id).Parent, element).Rvt_Way = db.Rvt_Way AndAlso CType(rvt_main.getRVT_KeyNode(rvt_id), element).Rvt_Way = circuit_id AndAlso Not CType(rvt_main.getRVT_KeyNode(rvt_id).Parent, db).RVT_ForceReplace Then
                     new_element = rvt_main.getRVT_KeyNode(rvt_id)
                     RVT_RecordProperties(new_element)
                     rvt_prepare_devices(new_element, rvt_main.copy_element(rvt_main.getRVT_KeyNode(rvt_id)))
@@ -88,7 +88,7 @@ Partial Public Module Revit
                     new_element = rvt_main.copy_element(rvt_main.getRVT_KeyNode(rvt_id), True)
                     rvt_prepare_devices(new_element, rvt_main.copy_element(rvt_main.getRVT_KeyNode(rvt_id)))
                     If rvt_main.getRVT_KeyNode(rvt_id).Parent IsNot Nothing Then
-                        rvt_main.getRVT_KeyNode(rvt_id).Parent.RVT_ForceReplace = True
+                        CType(rvt_main.getRVT_KeyNode(rvt_id).Parent, db).RVT_ForceReplace = True
                         existing_index = rvt_main.getRVT_KeyNode(rvt_id).Index
                         rvt_main.getRVT_KeyNode(rvt_id).Remove()
                     End If
@@ -133,7 +133,7 @@ Partial Public Module Revit
                         End If
                         ._useCPD = False
                     Else
-                        .Rvt_Type = element.EnumRevitType.SpareFromLoad
+                        .Rvt_Type = element.EnumRevitType.Spare
                         If xe.Attribute("load_name") IsNot Nothing Then
                             ._Description = xe.Attribute("load_name").Value
                         Else
@@ -173,7 +173,7 @@ Partial Public Module Revit
                 new_element.__color = Drawing.Color.Sienna
             End If
         Else
-            new_element.Rvt_Type = element.EnumRevitType.Normal
+            new_element.Rvt_Type = element.EnumRevitType.Circuit
             new_element.RaiseCPDRequired = False 'durante lesportazione eview non fa le operazioni automatiche
             rvt_setType(xe, new_element, db)
             If isSpace OrElse isSpare Then
@@ -193,7 +193,7 @@ Partial Public Module Revit
                         End If
                         ._useCPD = False
                     Else
-                        .Rvt_Type = element.EnumRevitType.SpareFromLoad
+                        .Rvt_Type = element.EnumRevitType.Spare
                         If xe.Attribute("load_name") IsNot Nothing Then
                             ._Description = xe.Attribute("load_name").Value
                         ElseIf circuit_id.ToLower <> "spare" Then
@@ -436,7 +436,7 @@ Partial Public Module Revit
                     End If
                     new_element._DC = db._DC
                     If db.Nodes.Count > 0 Then
-                        With db.Nodes(db.Nodes.Count - 1)
+                        With CType(db.Nodes(db.Nodes.Count - 1), element)
                             If .type = 1 Then
                                 If .Color = Drawing.Color.Sienna Then
                                     new_element.__color = Drawing.Color.Black

@@ -71,7 +71,7 @@ Partial Module Revit
                         sr.Density = 0
                     End If
                 End If
-                sr.DensityMethod = SpaceRow.EnumDensityMethod.Density
+                sr.DensityMethod = SpaceRow.EnumDensityMethod.WattPerM2
                 ' Imported density rows carry no diversity and unity power factor.
                 sr.Diversity = 1
                 sr.pf = 1
@@ -100,7 +100,7 @@ Partial Module Revit
                         sr2.Density = 0
                     End If
 
-                    sr2.DensityMethod = SpaceRow.EnumDensityMethod.Density
+                    sr2.DensityMethod = SpaceRow.EnumDensityMethod.WattPerM2
                     sr2.Diversity = 1
                     sr2.pf = 1
                 End If
@@ -194,12 +194,12 @@ Partial Module Revit
                     db._kind = "102"
                     db._isSwitchBoard = True
                     ' Single-phase rectifiers do not read a phase voltage. Only kind 9 does.
-                    db.RectifierType = db.EnumRectifierType.SinglePhase
+                    db.RectifierType = db.elemenTyperectifierType.ACtoDC
                     db._TransformerDC = True
                 ElseIf RVTEM_KIND = "9" Then 'is Rectifier
                     db._kind = "102"
                     db._isSwitchBoard = True
-                    db.RectifierType = db.EnumRectifierType.ThreePhase
+                    db.RectifierType = db.elemenTyperectifierType.ACtoDC
                     db._TransformerDC = True
                     If db._TransformerVoltsPhase <> 12 Then
                         Dim DONE2 As Boolean = False

@@ -447,7 +447,7 @@ Partial Public Module Revit
         End If
 
 
-        active_db.Rvt_Type = element.EnumRevitType.RVT_Panel
+        active_db.Rvt_Type = element.EnumRevitType.Panel
         active_db.Rvt_Key = rvt_id
         active_db.Rvt_Way = rvt_way
         active_db.Rvt_EOM_Kind = rvt_kind
@@ -668,21 +668,21 @@ Partial Public Module Revit
                     ' Gray.
                     If ways_count = 0 Then
 
-                        Dim spare_list As New List(Of spare)
+                        Dim spare_list As New List(Of ElectricalOMCommon.spare)
                         ways_count = 1
                         active_db.ways_value = ways_count
                         If active_db.type = 1 Then
-                            Dim ds As New spare
+                            Dim ds As New ElectricalOMCommon.spare
                             ds.__color = active_db.Color
                             spare_list.Add(ds)
                         Else
-                            Dim ds As New spare
+                            Dim ds As New ElectricalOMCommon.spare
                             ds.__color = Color.Sienna
                             spare_list.Add(ds)
-                            ds = New spare
+                            ds = New ElectricalOMCommon.spare
                             ds.__color = Color.Black
                             spare_list.Add(ds)
-                            ds = New spare
+                            ds = New ElectricalOMCommon.spare
                             ds.__color = Color.Gray
                             spare_list.Add(ds)
                         End If
@@ -1806,7 +1806,7 @@ Partial Public Module Revit
                     RVT_SetLength(x1, split_board)
                     RVT_SetEquipmentType(x1, split_board)
                     active_db.RVT_ForceReplace = True
-                    split_board.Rvt_Type = element.EnumRevitType.RVT_Panel
+                    split_board.Rvt_Type = element.EnumRevitType.Panel
                     rvt_found_ids.Add(split_board.Rvt_Key)
 
                     ' An existing node with the split board's key gives up its settings and is
@@ -1831,14 +1831,14 @@ Partial Public Module Revit
 
                             If last_element.type = 1 Then
                                 If last_element.Color = Color.Black Then
-                                    Dim sp As New spare
+                                    Dim sp As New ElectricalOMCommon.spare
                                     sp.Color = Color.Gray
                                     active_db.Nodes.Add(sp)
                                 ElseIf last_element.Color = Color.Sienna Then
-                                    Dim sp As New spare
+                                    Dim sp As New ElectricalOMCommon.spare
                                     sp.Color = Color.Black
                                     active_db.Nodes.Add(sp)
-                                    sp = New spare
+                                    sp = New ElectricalOMCommon.spare
                                     sp.Color = Color.Gray
                                     active_db.Nodes.Add(sp)
                                 End If
@@ -1866,19 +1866,19 @@ Partial Public Module Revit
                             If split_bd._type = 1 Then
                                 split_bd._color = split_board._color
 
-                                Dim sp As New spare
+                                Dim sp As New ElectricalOMCommon.spare
                                 sp.Color = split_bd.Color
                                 split_bd.Nodes.Add(sp)
                             Else
-                                Dim sp As New spare
+                                Dim sp As New ElectricalOMCommon.spare
                                 sp.Color = Color.Sienna
                                 split_bd.Nodes.Add(sp)
 
-                                sp = New spare
+                                sp = New ElectricalOMCommon.spare
                                 sp.Color = Color.Black
                                 split_bd.Nodes.Add(sp)
 
-                                sp = New spare
+                                sp = New ElectricalOMCommon.spare
                                 sp.Color = Color.Gray
                                 split_bd.Nodes.Add(sp)
 
@@ -1888,7 +1888,7 @@ Partial Public Module Revit
                             split_bd._HideConductor = True
 
                             split_bd.Rvt_Key = split_board.Rvt_Key & "_split_" & split_i
-                            split_bd.Rvt_Type = element.EnumRevitType.RVT_Panel
+                            split_bd.Rvt_Type = element.EnumRevitType.Panel
                             rvt_found_ids.Add(split_bd.Rvt_Key)
                             If Not rvt_main.getRVT_KeyNode(split_bd.Rvt_Key) Is Nothing Then
                                 Dim existsNode As element = rvt_main.getRVT_KeyNode(split_bd.Rvt_Key)
@@ -1935,7 +1935,7 @@ Partial Public Module Revit
                     active_db._ways_value = 1
 
                     If active_db.type = 1 Then
-                        Dim sp1 As New spare
+                        Dim sp1 As New ElectricalOMCommon.spare
                         sp1.__color = active_db.Color
                         sp1.next_way = 1
 
@@ -1944,21 +1944,21 @@ Partial Public Module Revit
 
                         active_db.Nodes.Add(sp1)
                     Else
-                        Dim sp1 As New spare
+                        Dim sp1 As New ElectricalOMCommon.spare
                         sp1.__color = Color.Sienna
                         sp1.next_way = 1
 
                         active_db.Nodes.Add(sp1)
                         sp1.RefreshNote(False)
                         element.SetNodeText(sp1, False, Nothing, False)
-                        sp1 = New spare
+                        sp1 = New ElectricalOMCommon.spare
                         sp1.__color = Color.Black
                         sp1.next_way = 1
 
                         sp1.RefreshNote(False)
                         element.SetNodeText(sp1, False, Nothing, False)
                         active_db.Nodes.Add(sp1)
-                        sp1 = New spare
+                        sp1 = New ElectricalOMCommon.spare
                         sp1.__color = Color.Gray
                         sp1.next_way = 1
 
@@ -2003,7 +2003,7 @@ Partial Public Module Revit
                             ' a three-phase board is 12 poles; if the children use 10 and the last
                             ' one is Sienna, a Black spare and a Gray spare are added.
                             For i1 = 0 To (active_db.ways_value * active_db.type) - number_of_ways - 1
-                                Dim sp As New spare
+                                Dim sp As New ElectricalOMCommon.spare
                                 sp.Color = current_c
                                 active_db.Nodes.Add(sp)
 

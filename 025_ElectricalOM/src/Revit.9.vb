@@ -59,7 +59,7 @@ Partial Public Module Revit
 
         ' Only boards whose type is EnumPhase.T are padded. An empty board has no last way to
         ' continue from, so it is left as is.
-        If parentDb.type <> ElectricalOMCommon.db.EnumPhase.T Then
+        If parentDb.type <> ElectricalOMCommon.db.EnumType.ThreePhase Then
             Exit Sub
         End If
         If parentDb.Nodes.Count = 0 Then

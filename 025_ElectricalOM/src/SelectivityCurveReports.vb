@@ -2,7 +2,7 @@ Imports ElectricalOMCommon
 
 Module SelectivityCurveReports
 
-    Friend ReportCurveType As CurveViewer.CurveInstance.EnumCurveTypes = CurveViewer.CurveInstance.EnumCurveTypes.Normal
+    Friend ReportCurveType As CurveViewer.CurveInstance.EnumCurveTypes = CurveViewer.CurveInstance.EnumCurveTypes.TimeAmps
 
     Friend Function CurveReportType() As reportview.EnumReportType?
         Select Case ReportCurveType
@@ -10,18 +10,18 @@ Module SelectivityCurveReports
                 Return reportview.EnumReportType.DiscriminationLetThrough
             Case CurveViewer.CurveInstance.EnumCurveTypes.CurrentLimiting
                 Return reportview.EnumReportType.DiscriminationCurrentLimiting
-            ' Normal and any other type give Nothing, not a discrimination variant.
+            ' TimeAmps and any other type give Nothing, not a discrimination variant.
             Case Else
                 Return Nothing
         End Select
     End Function
 
     ''' <summary>
-    ''' Normal curves always show. Other types need a curve instance for this downstream element
+    ''' Time-current (TimeAmps) curves always show. Other types need a curve instance for this downstream element
     ''' whose input device has at least one point of that type.
     ''' </summary>
     Friend Function ShowReportCurve(ByVal main As main, ByVal downstream As Object) As Boolean
-        If ReportCurveType = CurveViewer.CurveInstance.EnumCurveTypes.Normal Then
+        If ReportCurveType = CurveViewer.CurveInstance.EnumCurveTypes.TimeAmps Then
             Return True
         End If
         Dim viewer As CurveViewer = main.DiscriminationStudyControl1.PdViewer1.CurveViewer1

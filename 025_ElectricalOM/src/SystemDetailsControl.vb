@@ -58,7 +58,7 @@ Public Class SystemDetailsControl
         Dim r As Integer = premimisedTypes.IndexOf(ps.PremisesType)
         ' A premises type missing from the list falls back to Εμπορικό. For example, ASNZS3000 is
         ' hidden outside AS/NZS mode.
-        ComboBoxInstallationType.SelectedIndex = If(r >= 0, r, premimisedTypes.IndexOf(ElectricalOMCommon.PremisesSettings.EnumPremisesType.Εμπορικό))
+        ComboBoxInstallationType.SelectedIndex = If(r >= 0, r, premimisedTypes.IndexOf(ElectricalOMCommon.PremisesSettings.EnumPremisesType.Offices))
         NumericUpDownLevel.Value = PremisesSetting.Level
 
 

@@ -126,7 +126,7 @@ Public Class TemplatesControl
             Dim s = DirectCast(node, supply)
             If s._TransformerDC Then
                 Return "DC"
-            ElseIf s.type = EnumPhases.eSinglePh Then
+            ElseIf s.type = element.EnumType.SinglePhase Then
                 Return "1Ph"
             Else
                 Return "3Ph"
@@ -135,7 +135,7 @@ Public Class TemplatesControl
             Dim elm = DirectCast(node, ElectricalOMCommon.element)
             If elm.DC Then
                 Return "DC"
-            ElseIf elm.type = EnumPhases.eSinglePh Then
+            ElseIf elm.type = element.EnumType.SinglePhase Then
                 Return "1Ph"
             Else
                 Return "3Ph"

@@ -442,7 +442,7 @@ Module TysoftImportFunctions
         Dim r As New DBRow(e, Nothing, e.type)
         e.MobileEOM_Test.Add(r)
 
-        r.ImportSource = DBRow.ImportSourceEnum.Schedule
+        r.ImportSource = DBRow.ImportSourceEnum.Tysoft
         r.DateCreatedMobileEOM = Now.ToShortDateString
         r.ALL_R1R2 = getXValue(x, "R1R1")
         r.ALL_R2 = getXValue(x, "R2")

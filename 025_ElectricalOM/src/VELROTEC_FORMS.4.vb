@@ -62,7 +62,7 @@ Partial Public Class VELROTEC_FORMS
                                 Else
                                     If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase Then
                                         If Not CType(x, element).TypeElement.RingCircuit Then
-                                            If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories._7_2_2b_Prizes_AllOtherCircuits Then
+                                            If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.SocketOutlets Then
                                                 RadialSocketsCount += 1
                                             End If
                                         End If
@@ -75,7 +75,7 @@ Partial Public Class VELROTEC_FORMS
                                     ThreePhSocketsCount += 1
                                 ElseIf CType(x, element).type = Tree.TreeNode.EnumType.ThreePhase Then
                                     If Not CType(x, element).TypeElement.RingCircuit Then
-                                        If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories._7_2_2b_Prizes_AllOtherCircuits Then
+                                        If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.SocketOutlets Then
                                             ThreePhSocketsCount += 1
                                         End If
                                     End If
@@ -159,7 +159,7 @@ Partial Public Class VELROTEC_FORMS
                                 Else
                                     If CType(x, element).type = Tree.TreeNode.EnumType.SinglePhase Then
                                         If Not CType(x, element).TypeElement.RingCircuit Then
-                                            If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories._7_2_2b_Prizes_AllOtherCircuits Then
+                                            If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.SocketOutlets Then
                                                 RadialSocketsCount += 1
                                             End If
                                         End If
@@ -170,7 +170,7 @@ Partial Public Class VELROTEC_FORMS
                                     ThreePhSocketsCount += 1
                                 ElseIf CType(x, element).type = Tree.TreeNode.EnumType.ThreePhase Then
                                     If Not CType(x, element).TypeElement.RingCircuit Then
-                                        If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories._7_2_2b_Prizes_AllOtherCircuits Then
+                                        If CType(x, element).TypeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.SocketOutlets Then
                                             ThreePhSocketsCount += 1
                                         End If
                                     End If

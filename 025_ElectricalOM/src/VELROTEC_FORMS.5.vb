@@ -134,8 +134,14 @@ Partial Public Class VELROTEC_FORMS
         Dim tsbPrint As ToolStripButton
         ' This depends on the internal layout of the preview dialog: its second control must be
         ' the ToolStrip, and its first item the print button.
+        ' Under Mono the dialog carries a ToolBar instead, whose first button prints.
+        Dim monoBar As ToolBar = PrintPreviewDialog1.Controls.OfType(Of ToolBar)().FirstOrDefault()
+        If monoBar IsNot Nothing Then
+            monoBar.Buttons(0).Visible = False
+        Else
         tsbPrint = CType(PrintPreviewDialog1.Controls(1), ToolStrip).Items(0)
         tsbPrint.Visible = False
+        End If
         ' Hashtable.Add throws on a duplicate key, so this setup can run only once on the same
         ' table.
         powers.Add("L1X", 0)

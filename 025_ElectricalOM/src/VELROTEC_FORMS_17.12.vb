@@ -308,7 +308,7 @@ Partial Public Class VELROTEC_FORMS_17
         If newBmp IsNot Nothing Then p.BackgroundImage = newBmp
     End Sub
 
-    Private Sub ΚενήΕκτύπωσηToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ΚενήΕκτύπωσηToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ΚενήΕκτύπωσηToolStripMenuItem.Click
 
         If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
 

@@ -24,7 +24,7 @@ Partial Public Class VELROTEC_FORMS_17
         End If
     End Function
 
-    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton1.CheckedChanged
         If RadioButton1.Checked Then
 
             ' Cleared together with the combo items so stored indexes never point at entries from
@@ -96,7 +96,7 @@ Partial Public Class VELROTEC_FORMS_17
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         ' Both panel checks are evaluated; when neither panel is visible the group box is hidden
         ' instead.
         If Panel_5.Visible Or Panel_4.Visible Then
@@ -106,7 +106,7 @@ Partial Public Class VELROTEC_FORMS_17
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
         If Panel_5.Visible Or Panel_4.Visible Then
             loadkVA(1)
         Else

@@ -7,7 +7,7 @@ Partial Public Class VELROTEC_FORMS_17
     ''' Fills the fields of whichever certificate page is visible. Only the first visible panel in
     ''' this chain is filled, and nothing is done if none is visible.
     ''' </summary>
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         ' DBs(0) is read before any panel is checked, so DBs must have at least one item even for
         ' pages that never use db.
         Dim db As ElectricalOMCommon.db = DBs(0)

@@ -10,7 +10,7 @@ Partial Public Class VELROTEC_FORMS_17
     ''' <summary>
     ''' The English and Greek texts list the same load rules and have to be changed together.
     ''' </summary>
-    Private Sub PictureBox21_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox21_Click(sender As Object, e As EventArgs) Handles PictureBox21.Click
         If lang = "_en" Then
             MessageBox.Show("The circuit loads are calculated as fallows: " & vbCrLf _
                             & vbCrLf _
@@ -67,14 +67,14 @@ Partial Public Class VELROTEC_FORMS_17
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub PictureBox1_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
         RadioButton1.Checked = True
     End Sub
 
-    Private Sub PictureBox2_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox2_Click(sender As Object, e As EventArgs) Handles PictureBox2.Click
         RadioButton2.Checked = True
     End Sub
-    Private Sub ΠεριβάλλονΕκτυπωτήToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ΠεριβάλλονΕκτυπωτήToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ΠεριβάλλονΕκτυπωτήToolStripMenuItem.Click
         Dim printSelector As New PrintSelector_17
         printSelector.Velrotec = Me
         ' Panel1 covers the whole form while the print selector is open and is hidden again

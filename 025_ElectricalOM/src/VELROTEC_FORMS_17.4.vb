@@ -772,7 +772,7 @@ startold:
                                         ' group continues at the top (row 0) of a later page, the
                                         ' text is repeated with "(Συνέχεια)" beside it.
                                         If el.isFirstFromSplit Then
-                                            e.Graphics.DrawLine(New Pen(Drawing.Color.Black, 2), 43, (top + row * xl) - 2, 1090, (top + row * xl) - 2)
+                                            e.Graphics.DrawLine(New Pen(Drawing.Color.Black, 2), 43, CSng((top + row * xl) - 2), 1090, CSng((top + row * xl) - 2))
                                             If el.FromSplitDBParentTextDirectionLeft Then
                                                 e.Graphics.DrawString(el.FromSplitDBParentText, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, 25, (top + row * xl) - 5, New StringFormat(StringFormatFlags.DirectionVertical))
                                             Else

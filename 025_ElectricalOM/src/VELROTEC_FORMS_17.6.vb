@@ -146,7 +146,13 @@ Partial Public Class VELROTEC_FORMS_17
         SetLang()
         ' This hides the first button on the preview toolbar. It assumes the toolbar is the
         ' dialog's second child control.
+        ' Under Mono the dialog carries a ToolBar instead, whose first button prints.
+        Dim monoBar As ToolBar = PrintPreviewDialog1.Controls.OfType(Of ToolBar)().FirstOrDefault()
+        If monoBar IsNot Nothing Then
+            monoBar.Buttons(0).Visible = False
+        Else
         DirectCast(DirectCast(DirectCast(PrintPreviewDialog1.Controls(1), ToolStrip).Items(0), ToolStripButton), ToolStripItem).Visible = False
+        End If
 
         ' Add throws on a duplicate key, so this must run only once per powers table, and powers
         ' must already exist.

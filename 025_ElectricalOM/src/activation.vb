@@ -231,10 +231,10 @@ Public Class activation
                 ' The licence string must have exactly ten '#'-separated fields. For example,
                 ' "a#b#c#d#e#f#g#h#i#j" splits into 10 parts; nine or eleven parts are rejected.
                 If e.Result(2).ToString().Split("#").Length = 10 Then
-                    If setElectricalCalcLicense(e.Result(2)) Then
-                        Dim l = getLicensedAddonModules()
+                    If LicenseManager.setElectricalCalcLicense(e.Result(2)) Then
+                        Dim l = LicenseManager.getLicensedAddonModules()
                         Dim modulesstr As String = ""
-                        For Each naddmod As LicensedAddonModules In l
+                        For Each naddmod As LicenseManager.LicensedAddonModules In l
                             modulesstr &= naddmod.ToString & vbNewLine
                         Next
                         If modulesstr.Length > 0 Then

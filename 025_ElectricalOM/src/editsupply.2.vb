@@ -353,7 +353,7 @@ Partial Public Class editsupply
             ' The fuse is timed at the CT secondary current, using total clearing time. A result
             ' of 10000 s or more is shown as not operating and fails, because it exceeds 5 s.
             Dim fuseTime As Double = getTimeAtFaultByCurve(hvDevice, faultCT, 1, fuseCurve, ds, False, False, 0,
-                                                           Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.TotalClearing,
+                                                           Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Calc,
                                                            GlobalData.EnumCurvePurpose.None)
             ' The check counts only when the curve returned a positive time.
             lvCheck.Checked = (fuseTime > 0)
@@ -377,7 +377,7 @@ Partial Public Class editsupply
                             "Αντοχή της ασφάλειας στο ρεύμα ενεργοποίησης")}
         Dim inrushMultiplier As Double = NumericUpDownInrushMultiplier.Value
         Dim inrushDuration As Double = NumericUpDownInrushDuration.Value
-        Dim ratedPrimary As Double = PrimaryAmps(CDbl(NumericUpDownkVA.Value), CDbl(NumericUpDownPrimaryV.Value), CDbl(NumericUpDownTransformerV.Value), supply.type)
+        Dim ratedPrimary As Double = ElectricalOMCommon.supply.PrimaryAmps(CDbl(NumericUpDownkVA.Value), CDbl(NumericUpDownPrimaryV.Value), CDbl(NumericUpDownTransformerV.Value), supply.type)
         If fuseCurve Is Nothing OrElse ratedPrimary <= 0 OrElse inrushMultiplier <= 0 OrElse inrushDuration <= 0 Then
             inrushCheck.Details = If(en, "The inrush or the fuse's curve is not known.",
                                          "Το ρεύμα ενεργοποίησης ή η καμπύλη της ασφάλειας δεν είναι γνωστά.")
@@ -386,7 +386,7 @@ Partial Public Class editsupply
             ' × 10 on a 20:1 CT gives 26.25 A.
             Dim inrushCT As Double = ratedPrimary * inrushMultiplier / ratio
             Dim preArcTime As Double = getTimeAtFaultByCurve(hvDevice, inrushCT, 1, fuseCurve, ds, False, False, 0,
-                                                             Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.PreArcing,
+                                                             Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Inrush,
                                                              GlobalData.EnumCurvePurpose.None)
             inrushCheck.Checked = (preArcTime > 0)
             ' The check fails only if the fuse starts melting within the inrush duration. A

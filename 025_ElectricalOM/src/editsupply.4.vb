@@ -263,7 +263,7 @@ Partial Public Class editsupply
             TabPageHV.Controls.Add(CheckBoxTxDamage)
             TabPageHV.Controls.Add(ButtonTxDamage)
             TabPageHV.Controls.Add(PictureBoxTxDamage)
-            Dim txInputChanged As EventHandler = Sub(a, b) txDamageRefresh()
+            Dim txInputChanged As EventHandler = Sub(a, b) _refreshTxDamage()
             AddHandler NumericUpDownkVA.ValueChanged, txInputChanged
             AddHandler NumericUpDownZper.ValueChanged, txInputChanged
             AddHandler NumericUpDownPrimaryV.ValueChanged, txInputChanged
@@ -318,9 +318,9 @@ Partial Public Class editsupply
         Dim secV = _txDamageSecondaryV()
         If secV <= 0.0 Then Return Nothing
         Dim MVoverLV As Double = 1.0
-        ' The CT ratio counts only for thermomagnetic devices with the CT enabled and a non-zero
+        ' The CT ratio counts only for relays with the CT enabled and a non-zero
         ' CT output. It is rounded to a whole number.
-        If devIn.DeviceFamelyType = DeviceType.EnumDeviceInType.ThermoMagnetic AndAlso CheckBoxUseCT.Checked AndAlso NumericUpDownCT_out.Value > 0 Then
+        If devIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay AndAlso CheckBoxUseCT.Checked AndAlso NumericUpDownCT_out.Value > 0 Then
             MVoverLV = Math.Round(CDbl(NumericUpDownCT_In.Value) / CDbl(NumericUpDownCT_out.Value))
         End If
         ' Multiplier referring the HV device to the secondary. Example: 20 kV, CT 100/5 and 400 V

@@ -38,7 +38,7 @@ Partial Public Class editsupply
             ' at the Imax > 0 test is skipped. Multiplying by 1.1 or 1.05 keeps it negative.
             Dim Isc3ph As Double = -1
             Dim Isc1ph As Double = -1
-            If supply.type = ElectricalOMCommon.supply.EnumEnergySource.Three_phase AndAlso TextBoxIsc3ph.Text.Length > 0 AndAlso IsNumeric(TextBoxIsc3ph.Text) Then
+            If supply.type = ElectricalOMCommon.supply.EnumType.ThreePhase AndAlso TextBoxIsc3ph.Text.Length > 0 AndAlso IsNumeric(TextBoxIsc3ph.Text) Then
                 Isc3ph = TextBoxIsc3ph.Text
             End If
             If TextBoxIef.Text.Length > 0 AndAlso IsNumeric(TextBoxIef.Text) Then
@@ -113,7 +113,7 @@ Partial Public Class editsupply
                 ' entry is numeric.
                 Dim Isc3ph As Double = 0
                 Dim Isc1ph As Double = 0
-                If supply.type = ElectricalOMCommon.supply.EnumEnergySource.Three_phase AndAlso TextBoxIsc3ph.Text.Length > 0 AndAlso IsNumeric(TextBoxIsc3ph.Text) Then
+                If supply.type = ElectricalOMCommon.supply.EnumType.ThreePhase AndAlso TextBoxIsc3ph.Text.Length > 0 AndAlso IsNumeric(TextBoxIsc3ph.Text) Then
                     Isc3ph = TextBoxIsc3ph.Text
                 End If
                 If TextBoxIef.Text.Length > 0 AndAlso IsNumeric(TextBoxIef.Text) Then
@@ -132,7 +132,7 @@ Partial Public Class editsupply
                 ProtectiveDeviceSelectorControlEAC._IcuLimit = Imax
                 Dim uc As Double = Convert.ToDouble(NumericUpDown3.Value)
                 If ComboBoxConnection.SelectedIndex = 0 Then    'triphase
-                    If supply.type = ElectricalOMCommon.supply.EnumEnergySource.Three_phase Then
+                    If supply.type = ElectricalOMCommon.supply.EnumType.ThreePhase Then
                         If NumericUpDown3.Value <> 230 AndAlso NumericUpDown3.Value <> 240 AndAlso NumericUpDown3.Value <> 250 AndAlso NumericUpDown3.Value <> 220 AndAlso NumericUpDown3.Value <> 400 AndAlso NumericUpDown3.Value <> 120 AndAlso NumericUpDown3.Value <> 277 Then
                             Electrical2OMeditionFunctions.myRound((NumericUpDown3.Value) * Math.Sqrt(3), 0)
                         End If
@@ -148,7 +148,7 @@ Partial Public Class editsupply
 
     Public Function getVoltsForImax() As Double
         Dim uc As Double
-        If supply.type = ElectricalOMCommon.supply.EnumEnergySource.Single_phase Then
+        If supply.type = ElectricalOMCommon.supply.EnumType.SinglePhase Then
             uc = NumericUpDown3.Value
         Else
             ' For supplies other than single-phase, the transformer line voltage is converted to
@@ -192,7 +192,7 @@ Partial Public Class editsupply
 
             ' The 1ph short-circuit value is range-checked only on three-phase or split-phase
             ' supplies.
-            If (supply.type = ElectricalOMCommon.supply.EnumEnergySource.Three_phase OrElse _splitPhaseSelected()) Then
+            If (supply.type = ElectricalOMCommon.supply.EnumType.ThreePhase OrElse _splitPhaseSelected()) Then
                 If (isc_one_phase > 200 OrElse isc_one_phase <= 0) Then
                     MessageBox.Show("Please make sure the prospective short circuit values are correct [0.001 - 200kA]!", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Return False

@@ -35,9 +35,9 @@ Partial Public Module load_data
         If c = InstallationMethodComplyEnum.R_522_6_201 Then Return "522.6.201"
         If c = InstallationMethodComplyEnum.R_522_6_202 Then Return "522.6.202"
         If c = InstallationMethodComplyEnum.R_522_6_203 Then
-            ' From R_18th_IEE_ELEC_PREVIOUS onward this clause gives an empty string, which
+            ' Under the 18th Edition this clause gives an empty string, which
             ' callers cannot tell apart from an unmapped value.
-            If GlobalData.Regulation >= REGULATIONS.R_18th_IEE_ELEC_PREVIOUS Then
+            If GlobalData.IsAny18thEdition() Then
                 Return ""
             End If
             Return "522.6.203"

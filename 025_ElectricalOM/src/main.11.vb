@@ -99,14 +99,14 @@ Partial Public Class main
 
         activeImageList = ImageList1
 
-        ' Options must be loaded before the colour scheme index is read. Index 1 gives dark; any
-        ' other value, including -1, gives light.
+        ' Options must be loaded before the colour scheme index is read. Index 1 gives red-yellow-blue; any
+        ' other value, including -1, gives brown-black-grey.
         Options.LoadSetOptions(True)
 
         If Options.ComboBoxColorScheme.SelectedIndex = 1 Then
-            GlobalData.ColorScheme = Electrical2OMeditionFunctions.EnumColorScheme.DarkColorScheme
+            GlobalData.ColorScheme = Electrical2OMeditionFunctions.EnumColorScheme.RedYellowBlue
         Else
-            GlobalData.ColorScheme = Electrical2OMeditionFunctions.EnumColorScheme.LightColorScheme
+            GlobalData.ColorScheme = Electrical2OMeditionFunctions.EnumColorScheme.BrownBlackGray
         End If
 
         ChangeImagesColor(GlobalData.ColorScheme)

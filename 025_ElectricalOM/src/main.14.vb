@@ -140,7 +140,7 @@ Partial Public Class main
                 Dim _number As Integer, _phase As Boolean
                 _group._number_and_phase(_number, _phase)
                 For _index = 0 To _number - 1
-                    Dim _spare As New spare
+                    Dim _spare As New ElectricalOMCommon.spare
                     .Nodes.Insert(_node_index + 1, _spare)
                 Next
             End With
@@ -181,7 +181,7 @@ Partial Public Class main
                     Dim index_of_circuit_in_switchboard = CType(_group.Parent, GroupOM).Circuits.IndexOf(_group)
 
                     If index_of_circuit_in_switchboard >= 0 Then
-                        cf._remove_all_devices(index_of_circuit_in_switchboard, FeederSide.BackSide)
+                        cf._remove_all_devices(index_of_circuit_in_switchboard, FeederSide.Two)
                     End If
                 End If
                 ' The switchboard's add/remove handler is switched off only around

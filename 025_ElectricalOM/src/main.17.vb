@@ -61,7 +61,7 @@ Partial Public Class main
         d = node
         dbloads.TextBoxkWhYear.Text = d.TotalkWhYear
 
-        If d.type = ElectricalOMCommon.element.eType.single_phase Then
+        If d.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
             ThreePhElementToolStripMenuItem.Enabled = False
         Else
             ThreePhElementToolStripMenuItem.Enabled = True
@@ -93,7 +93,7 @@ Partial Public Class main
             dbloads.TextBox50.Text = myRound(d.IB_L2_connected_all_sources, 2)
             dbloads.TextBox49.Text = myRound(d.IB_L3_connected_all_sources, 2)
 
-            If d.type = ElectricalOMCommon.element.eType.single_phase Then
+            If d.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
                 If d.IsPhPh Then
                     dbloads.TextBoxConnectedN.Text = "-"
                 Else
@@ -107,7 +107,7 @@ Partial Public Class main
                     End If
                 End If
             Else
-                If d.PhaseType = ElectricalOMCommon.element.ePhaseType.Single_Phase Then
+                If d.PhaseType = ElectricalOMCommon.db.EnumPhaseType.OnlyThreePhase Then
                     dbloads.TextBoxConnectedN.Text = "-"
                 Else
                     dbloads.TextBoxConnectedN.Text = "N:" & myRound(d.Ib_connected_N, 2)
@@ -141,7 +141,7 @@ Partial Public Class main
             dbloads.TextBox58.Text = myRound(d.IB_L2_df_all_sources, 2)
             dbloads.TextBox57.Text = myRound(d.IB_L3_df_all_sources, 2)
 
-            If d.type = ElectricalOMCommon.element.eType.single_phase Then
+            If d.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
                 If d.IsPhPh Then
                     dbloads.TextBoxDivN.Text = "-"
                 Else
@@ -152,7 +152,7 @@ Partial Public Class main
                     End If
                 End If
             Else
-                If d.PhaseType = ElectricalOMCommon.element.ePhaseType.Single_Phase Then
+                If d.PhaseType = ElectricalOMCommon.db.EnumPhaseType.OnlyThreePhase Then
                     dbloads.TextBoxDivN.Text = "-"
                 Else
                     dbloads.TextBoxDivN.Text = "N:" & myRound(d.Ib_df_N, 2)
@@ -185,7 +185,7 @@ Partial Public Class main
             dbloads.TextBoxAspL2.Text = myRound(d.IB_L2_all_sources, 2)
             dbloads.TextBoxAspL3.Text = myRound(d.IB_L3_all_sources, 2)
 
-            If d.type = ElectricalOMCommon.element.eType.single_phase Then
+            If d.type = ElectricalOMCommon.element.EnumType.SinglePhase Then
                 If d.IsPhPh Then
                     dbloads.TextBoxDivSpN.Text = "-"
                 Else
@@ -196,7 +196,7 @@ Partial Public Class main
                     End If
                 End If
             Else
-                If d.PhaseType = ElectricalOMCommon.element.ePhaseType.Single_Phase Then
+                If d.PhaseType = ElectricalOMCommon.db.EnumPhaseType.OnlyThreePhase Then
                     dbloads.TextBoxDivSpN.Text = "-"
                 Else
                     dbloads.TextBoxDivSpN.Text = "N:" & myRound(d.IB_N_all_sources, 2)

@@ -19,7 +19,7 @@ Partial Public Class main
 
         Dim _guid As Guid = Guid.Empty
         Dim redraw As Boolean
-        Dim OM As PelmeRa.Primitives.ExposedOM
+        Dim OM As PelmeRa.Primitives.CircuitOM
         Dim temp, new_ways As Integer
         Dim undo_index As Integer
         ' Ways are counted in single-phase slots. For example, a three-phase board (type 3) going

@@ -30,7 +30,7 @@ Partial Public Class main
             If feeder Is Nothing OrElse feeder.ArcFlashLabelShown() Then
                 Return
             End If
-            SetArcLabelBoard(feeder, d.ArcCalcIsolator)
+            SetArcLabelDB(feeder, d.ArcCalcIsolator)
         Catch ex As Exception
         End Try
     End Sub

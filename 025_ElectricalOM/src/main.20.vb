@@ -164,7 +164,7 @@ Partial Public Class main
             ElseIf TreeView1.SelectedNode.TreeNodeType = Global.ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.NodeTypeCircuit Or
                     TreeView1.SelectedNode.TreeNodeType = Global.ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.NodeTypeSpare Then
                 If TreeView1.SelectedNode.TreeNodeType = Global.ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.NodeTypeSpare Then
-                    Dim spareNode As spare = DirectCast(TreeView1.SelectedNode, spare)
+                    Dim spareNode As ElectricalOMCommon.spare = DirectCast(TreeView1.SelectedNode, ElectricalOMCommon.spare)
                     If spareNode.OccupiedBySwitchboard Then
                         MessageBox.Show("This position is occupied by a switchboard", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
                         Me.Cursor = Cursors.Default
@@ -180,7 +180,7 @@ Partial Public Class main
                 FinalCircuitEditor1.this = TreeView1.SelectedNode
                 ' A spare is given a default installation method, codes, options and device before
                 ' the editor loads it.
-                If TypeOf FinalCircuitEditor1.this Is spare Then
+                If TypeOf FinalCircuitEditor1.this Is ElectricalOMCommon.spare Then
                     FinalCircuitEditor1.this.install_method = 5
                     FinalCircuitEditor1.this._MethodCode = "G7_1"
                     FinalCircuitEditor1.this.install_method_code = "7/1/1"

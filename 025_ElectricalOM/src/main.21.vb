@@ -114,7 +114,7 @@ Partial Public Class main
                         End If
                     ElseIf TypeOf PropertyGrid.SelectedObject.OriginalObject Is SymbolPropertySchematicItems Then
                         ' Any other symbol type is removed directly from the schematic.
-                        _schematics_control.RemoveDevice()
+                        _schematics_control._ptr_root.RemoveDevice(_schematics_control._ptr_root._grip_selection_, _schematics_control._ptr_root._SelectionForActions)
                         Exit Sub
                     End If
                 End If
@@ -136,7 +136,7 @@ Partial Public Class main
             ' The last supply of a switchboard cannot be deleted; the user is told to hide the
             ' source instead. Any exception from these casts also blocks the deletion.
             If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.supply AndAlso CType(node, supply).Nodes.Count > 0 AndAlso CType(node, supply).Nodes(0).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.spare Then
-                Dim SP_ = CType(CType(node, supply).Nodes(0), spare)
+                Dim SP_ = CType(CType(node, supply).Nodes(0), ElectricalOMCommon.spare)
                 If Not SP_.Switchboard Is Nothing Then
                     If CType(SP_.Switchboard, SwitchBoardOM).Supplies.Count <= 1 Then
                         MessageBox.Show("It's not allowed to remove this supply. You can hide the source from schematic functions.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
@@ -288,7 +288,7 @@ Partial Public Class main
                     Dim swbd = CType(node.Parent, db)
                     If swbd.isSwitchboard Then
                         ' _removing_circuits is True only while the node is being removed.
-                        _removing_circuits = True
+                        PelmeRa.Layouts.Algo._removing_circuits = True
                         Dim sup As supply = Nothing
                         If TypeOf node.Tag Is SwitchBoardOM Then
                             Dim swb = DirectCast(node.Tag, SwitchBoardOM)
@@ -308,13 +308,13 @@ Partial Public Class main
                         If Not sup Is Nothing AndAlso sup.MainDb Is Nothing Then
                             sup.Remove()
                         End If
-                        _removing_circuits = False
+                        PelmeRa.Layouts.Algo._removing_circuits = False
                     Else
                         ' Type 1 leaves one spare way and type 3 leaves three. Other types are
                         ' removed without any spare.
                         If CType(node, element).type = 1 Then
                             '!ADD A SPACE IN THE SAME LOCATION
-                            Dim newspare = New spare
+                            Dim newspare = New ElectricalOMCommon.spare
                             newspare.__color = CType(node, element).__color
                             newspare.DC = CType(node, element).DC
                             newspare.CTE = CType(node, element).CTE
@@ -330,11 +330,11 @@ Partial Public Class main
                             TreeView1.SelectedNode = newspare
                         ElseIf CType(node, element).type = 3 Then
                             '!ADD A SET OF SPACES IN THE SAME LOCATION
-                            Dim newspare1 = New spare
+                            Dim newspare1 = New ElectricalOMCommon.spare
                             newspare1.__color = Color.Sienna
-                            Dim newspare2 = New spare
+                            Dim newspare2 = New ElectricalOMCommon.spare
                             newspare2.__color = Color.Black
-                            Dim newspare3 = New spare
+                            Dim newspare3 = New ElectricalOMCommon.spare
                             newspare3.__color = Color.Gray
                             newspare1._Description = SpareTxt
                             newspare1.type = 1
@@ -374,15 +374,15 @@ Partial Public Class main
                 ' Circuits under a switchboard leave no spare; the selection moves to the
                 ' parent board.
                 If Parent.isSwitchboard Then
-                    _removing_circuits = True
+                    PelmeRa.Layouts.Algo._removing_circuits = True
                     node.Remove() ' remove db from tree
-                    _removing_circuits = False
+                    PelmeRa.Layouts.Algo._removing_circuits = False
                     TreeView1.SelectedNode = Parent
 
                 Else
                     If CType(node, element).type = 1 Then
                         '!ADD A SPACE IN THE SAME LOCATION
-                        Dim newspare = New spare
+                        Dim newspare = New ElectricalOMCommon.spare
                         newspare.DC = Parent.DC
                         newspare.CTE = Parent.CTE
                         newspare._Description = SpareTxt
@@ -409,9 +409,9 @@ Partial Public Class main
 
                     ElseIf CType(node, element).type = 3 Then
                         '!ADD A SET OF SPACES IN THE SAME LOCATION
-                        Dim newspare1 = New spare
-                        Dim newspare2 = New spare
-                        Dim newspare3 = New spare
+                        Dim newspare1 = New ElectricalOMCommon.spare
+                        Dim newspare2 = New ElectricalOMCommon.spare
+                        Dim newspare3 = New ElectricalOMCommon.spare
                         newspare1._Description = SpareTxt
                         newspare1.__color = Color.Sienna
                         newspare1.ImageIndex = 13

@@ -318,8 +318,8 @@ Partial Public Class main
         Dim _cableside = _parent_pn._side(_realRemoveIndex)
         Dim _index = _drop_node.Index
         Dim _realInternalSplitIndex = _parent_pn._internal_index(_realRemoveIndex)
-        Dim _internal_target = CType(_parent_pn.clone_no_children(), ExposedLayoutOM).Internal
-        _single_phase(_fase)
+        Dim _internal_target = CType(_parent_pn.clone_no_children(), BaseOM).Internal
+        PelmeRa.Elements.Functions._single_phase(_fase)
         Dim _bbts As BusBarTrunkingSectionOM = CType(_drop_node_combobox, BusBarTrunkingSectionOM)
         ' Phase and the real index are read above, before removal, because afterwards the node no
         ' longer sits under its parent.
@@ -337,7 +337,7 @@ Partial Public Class main
         CType(pn, TrunkingOM)._finalize_extension_alt(_drop_node_combobox, _drop_node, True, _bbts.TrunkOrientation) 'tap from source section BusbarTrunkingSectionOM
         CType(_drop_node.Tag, circuitOM).GeneralDescription(False)
         pn._reset_switchboards_indexes(True)
-        pn._post_rearrangement_ways_handler(pn.List, pn.ListSwitchboards, pn.ListAllSwitchboards)
+        CObj(pn)._post_rearrangement_ways_handler(pn.List, pn.ListSwitchboards, pn.ListAllSwitchboards)
         pn._add_group_coord_below(Nothing)
         pn._add_group_all_below()
         Me.EndUndo(_undo_nest)

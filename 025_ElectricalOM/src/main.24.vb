@@ -52,10 +52,10 @@ Partial Public Class main
 
         Dim idx_db = _drop_node.Index
         Dim real_idx = layout._internal_index(_index_db)
-        Dim internal_layout = layout.clone_no_children.Internal
+        Dim internal_layout = CType(layout.clone_no_children, BaseOM).Internal
 
 
-        _single_phase(circuit_phase)
+        PelmeRa.Elements.Functions._single_phase(circuit_phase)
         ' The section's tag is taken before the section is removed, because
         ' _finalize_extension_alt still needs it afterwards.
         Dim old_layout As LayoutOM = section.Tag
@@ -73,7 +73,7 @@ Partial Public Class main
         DirectCast(layout, TrunkingOM)._finalize_extension_alt(old_layout, section, True, DirectCast(old_layout, BusBarTrunkingSectionOM).TrunkOrientation)
 
         layout._reset_switchboards_indexes(True)
-        layout._post_rearrangement_ways_handler(layout.List, layout.ListSwitchboards, layout.ListAllSwitchboards)
+        CObj(layout)._post_rearrangement_ways_handler(layout.List, layout.ListSwitchboards, layout.ListAllSwitchboards)
         layout._add_group_coord_below(Nothing)
         layout._add_group_all_below()
         ' EndUndo runs before EnableRedraw, the same order used in _finish_section_tap_action.
@@ -131,7 +131,7 @@ Partial Public Class main
         Dim cln_list = layout.List.ShallowCopy
         Dim cln_list_sb = layout.ListSwitchboards.ShallowCopy
         Dim cln_list_all_sb = layout.ListAllSwitchboards.ShallowCopy
-        Dim internal_layout = layout.clone_no_children.Internal
+        Dim internal_layout = CType(layout.clone_no_children, BaseOM).Internal
         Dim real_idx_s = layout._internal_index(_old_index_db)
         Dim real_idx_t = layout._internal_index(_index_db)
 
@@ -147,7 +147,7 @@ Partial Public Class main
         ' One internal slot per phase is copied. For example, a three phase circuit at real_idx_s
         ' = 6 moves slots 6, 7 and 8 to real_idx_t through real_idx_t + 2.
         Dim upper_bound = 1
-        If Not _single_phase(circuit_phase) Then upper_bound = 3
+        If Not PelmeRa.Elements.Functions._single_phase(circuit_phase) Then upper_bound = 3
 
         layout._check_undo()
 
@@ -202,7 +202,7 @@ Partial Public Class main
         layout.List._reset_coords_no_order(0UI, Nothing)
 
         layout._reset_switchboards_indexes(True)
-        layout._post_rearrangement_ways_handler(layout.List, layout.ListSwitchboards, layout.ListAllSwitchboards)
+        CObj(layout)._post_rearrangement_ways_handler(layout.List, layout.ListSwitchboards, layout.ListAllSwitchboards)
 
         layout._add_group_coord_below(Nothing)
         layout._add_group_all_below()
@@ -284,7 +284,7 @@ Partial Public Class main
         Dim _old_side = layout._side(_old_index_db)
 
         Dim upper_bound = 1
-        If Not _single_phase(circuit_phase) Then upper_bound = 3
+        If Not PelmeRa.Elements.Functions._single_phase(circuit_phase) Then upper_bound = 3
 
         layout._check_undo()
 
@@ -315,7 +315,7 @@ Partial Public Class main
         layout.List._reset_coords_no_order(0UI, Nothing)
 
         layout._reset_switchboards_indexes(True)
-        layout._post_rearrangement_ways_handler(layout.List, layout.ListSwitchboards, layout.ListAllSwitchboards)
+        CObj(layout)._post_rearrangement_ways_handler(layout.List, layout.ListSwitchboards, layout.ListAllSwitchboards)
 
         layout._add_group_coord_below(Nothing)
         layout._add_group_all_below()
@@ -345,7 +345,7 @@ Partial Public Class main
     ''' as a tap only when its parent is a trunking section and both tags are set.
     ''' </summary>
     Private Function _section_of_tap_node(node As Tree.TreeNode) As Object
-        If node Is Nothing OrElse TypeOf node Is spare OrElse (TypeOf node Is db AndAlso DirectCast(node, db).BusBarTrunkingSection) Then Return Nothing
+        If node Is Nothing OrElse TypeOf node Is ElectricalOMCommon.spare OrElse (TypeOf node Is db AndAlso DirectCast(node, db).BusBarTrunkingSection) Then Return Nothing
         Dim section As db = TryCast(node.Parent, db)
         If section Is Nothing OrElse section.BusBarTrunkingSection = False OrElse section.Tag Is Nothing OrElse node.Tag Is Nothing Then Return Nothing
         ' section.Tag is an Object, so _is_tap_circuit is resolved at run time. Any exception,

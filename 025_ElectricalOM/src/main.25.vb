@@ -213,7 +213,7 @@ Partial Public Class main
         ' step is closed.
         _copy.ExtendedTag._undo_active = False
         If _section IsNot Nothing Then _section._move_tap_circuit_to_slot(_copy.Tag, _slot_index)
-        EOMFunctions.FixDbColors(_tree, False)
+        PelmeRa.EOMFunctions.FixDbColors(_tree, False)
         ' Device installation is enabled again before the devices are moved from the source clone.
         _logical.EnableInstallDevices(_install)
         Dim _copy_tap_index As Integer = _logical._index_of(_copy.Tag)

@@ -35,7 +35,7 @@ Partial Public Class main
             _drop.RemoveNoDisposal()
 
 
-            If _drop.type = ElectricalOMCommon.type_t._test Then
+            If CType(_drop, ElectricalOMCommon.element).type = ElectricalOMCommon.element.EnumType.ThreePhase Then
                 Dim spare_ As ElectricalOMCommon.spare
                 ' Each spare is inserted at the same position, so the three end up in reverse
                 ' order: Gray, Black, Sienna.
@@ -43,14 +43,14 @@ Partial Public Class main
                     spare_ = New ElectricalOMCommon.spare
                     spare_.__color = c
                     spare_._Description = SpareTxt
-                    spare_.type = ElectricalOMCommon.type_t._spare
+                    spare_.type = ElectricalOMCommon.element.EnumType.SinglePhase
                     _tree.Nodes.Insert(position, spare_)
                 Next c
             Else
                 Dim spare_ As ElectricalOMCommon.spare = New ElectricalOMCommon.spare
                 spare_.__color = dev_owner.__color
                 spare_._Description = SpareTxt
-                spare_.type = ElectricalOMCommon.type_t._spare
+                spare_.type = ElectricalOMCommon.element.EnumType.SinglePhase
 
                 _tree.Nodes.Insert(position, spare_)
             End If

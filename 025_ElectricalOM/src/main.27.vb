@@ -270,8 +270,8 @@ Partial Public Class main
 
                 ' This holds the Collapsed value of each slot before the move, so that it can be
                 ' restored on the node now in it.
-                _drop_layout_expand = DirectCast(_drop_layout_om, GroupOM).Collapsed(_drop_node_index)
-                _target_layout_expand = DirectCast(_targete_layout_om, GroupOM).Collapsed(target_node_index)
+                _drop_layout_expand = CObj(_drop_layout_om).Collapsed(_drop_node_index)
+                _target_layout_expand = CObj(_targete_layout_om).Collapsed(target_node_index)
 
                 Dim _drop_circuit_layout_om As LayoutOM = TryCast(_drop_circuitOM, LayoutOM)
                 Dim _target_circuit_layout_om As LayoutOM = TryCast(_target_circuit_om, LayoutOM)
@@ -460,7 +460,7 @@ Partial Public Class main
                 _drop_db = DirectCast(DirectCast(_drop_layout_om, CircuitOM).TreeNode, db)
                 If _drop_db.kind <> "0" Then
                     If CDbl(_drop_db.kind) < 100 Then
-                        If _drop_db.type = EnumDeviceTypes.CABLE Then
+                        If _drop_db.type = ElectricalOMCommon.element.EnumType.ThreePhase Then
 
                             ' Small three-phase cable boards get their bridges fixed and their
                             ' breadth reset after the swap.
@@ -480,7 +480,7 @@ Partial Public Class main
                 _target_db = DirectCast(DirectCast(_targete_layout_om, CircuitOM).TreeNode, db)
                 If _target_db.kind <> "0" Then
                     If CDbl(_target_db.kind) < 100 Then
-                        If _target_db.type = EnumDeviceTypes.CABLE Then
+                        If _target_db.type = ElectricalOMCommon.element.EnumType.ThreePhase Then
 
                             If DirectCast(_target_db.ExtendedTag, LayoutOM).Small3ph Then
                                 _target_db.ExtendedTag.FixBridges()

@@ -251,8 +251,8 @@ Partial Public Class main
                     ' already needed one.
                     DirectCast(Gr_clone, GroupOM).NeedsLayerReset = __schematics_control._ptr_root._layers_dictionary.ContainsKey(from_node.ExtendedTag) Or from_node.ExtendedTag.NeedsLayerReset
                 End If
-                DirectCast(Gr_clone, ExposedGroupOM).Copying = True
-                docuemnt_handle = CType(Gr_clone, ExposedOM).Document
+                DirectCast(Gr_clone, GroupOM).Copying = True
+                docuemnt_handle = CType(Gr_clone, CircuitOM).Document
                 If docuemnt_handle IsNot Nothing Then
                     ' Redraw on the clone's document stays off while the boards are copied. It is
                     ' restored after the clone's figure is removed.
@@ -292,9 +292,9 @@ Partial Public Class main
         If Not Gr_clone Is Nothing Then
             If TreeView1.Copying Then
                 DirectCast(Gr_clone, CircuitOM).EnablePrepareForCopy(prepare_copy_disabled)
-                Gr_clone.Internal._reduce_labels()
+                CType(Gr_clone, BaseOM).Internal._reduce_labels()
             End If
-            DirectCast(Gr_clone, ExposedGroupOM).Copying = False
+            DirectCast(Gr_clone, GroupOM).Copying = False
             If Not docuemnt_handle Is Nothing Then
                 DirectCast(Gr_clone, ExposedOM).RemoveFigure()
                 _TreeView1.EnableRedraw(docuemnt_handle, disBaledControl)

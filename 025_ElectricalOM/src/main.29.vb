@@ -158,7 +158,7 @@ Partial Public Class main
         _collect_copied_untethered(pasted, copied_untethered, 0)
         ' BeginInvoke runs this once the current message is handled, that is after the paste
         ' completes; the lambda captures this list.
-        If copied_untethered.Count > 0 Then BeginInvoke(New Action(Sub() _take_out_untethered_copied_boards(copied_untethered)))
+        If copied_untethered.Count > 0 Then BeginInvoke(New Action(Sub() _redraw_conductors_of_copied_untethered(copied_untethered)))
 #End Region
 
 #Region "Boards that are paged ones as copied"
@@ -180,7 +180,7 @@ Partial Public Class main
         Next
         ' Unlike the sections above, these boards are labelled as the pasted board.
         _make_paged_boards_automatic(copied_paged_boards, "the pasted board", turned_arrangement IsNot Nothing)
-        If copied_paged_boards.Count > 0 Then BeginInvoke(New Action(Sub() _take_out_copied_paged_boards(copied_paged_boards)))
+        If copied_paged_boards.Count > 0 Then BeginInvoke(New Action(Sub() _redraw_conductors_of_copied_untethered(copied_paged_boards, "was copied paged")))
 #End Region
 
         ' The conductors of the coupled sections are realigned once the paste is finished.

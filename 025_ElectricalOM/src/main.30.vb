@@ -150,7 +150,7 @@ Partial Public Class main
                 Try
                     '####################
                     Dim board = pasted_board
-                    Dim parent = board?._m_Group
+                    Dim parent = board?.Group
                     If board Is Nothing OrElse parent Is Nothing Then Continue For
                     Dim node As Tree.TreeNode = board.TreeNode
 
@@ -491,7 +491,7 @@ Partial Public Class main
             If board IsNot Nothing AndAlso
                board._right_switch_open = False Then
                 'closed --> open
-                _schematics_control._ptr_root._close_coupler_switch_action(board, GripSelection.Edit)
+                _schematics_control._ptr_root._close_coupler_switch_action(board, {GripSelection.NextCoupledDevice})
             End If
         End If
     End Sub

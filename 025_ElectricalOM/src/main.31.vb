@@ -64,7 +64,7 @@ Partial Public Class main
             Else
                 Dim _from_circuit = TryCast(from_node.ExtendedTag, CircuitOM)
                 Dim _from_polyline = If(_from_circuit Is Nothing OrElse _from_circuit.ConductorArray Is Nothing OrElse _from_circuit.ConductorArray.Length = 0, Nothing,
-                                        TryCast(CType(_from_circuit.Conductor(0), ExposedOM)?.Internal, PolyLine))
+                                        TryCast(CType(_from_circuit.Conductor(0), BaseOM)?.Internal, PolyLine))
                 ' Only a source conductor in manual mode and straightened is carried. Anything
                 ' else records nothing.
                 If _from_polyline Is Nothing OrElse Not _from_polyline.ManualMode OrElse Not _from_polyline.Straightened Then Exit Sub
@@ -135,7 +135,7 @@ Partial Public Class main
                 _feeder.MakeStraightConductor(Nothing, Nothing)
                 ' The length is read from the first conductor of the circuit after
                 ' MakeStraightConductor.
-                Dim _polyline = TryCast(CType(_circuit.Conductor(0), ExposedOM)?.Internal, PolyLine)
+                Dim _polyline = TryCast(CType(_circuit.Conductor(0), BaseOM)?.Internal, PolyLine)
                 Dim _length As Double = _entry.Value
                 ' A recorded length of -1 (not readable at the source) leaves only the
                 ' straightening by MakeStraightConductor, with no length set back.

@@ -299,7 +299,7 @@ Partial Public Class main
                 _to_sw_board._copy_switchboard_db_node_post_op(CType(from_node.ExtendedTag, SwitchBoardOM))
             End If
             If _has_downstream_layers(from_node) Then
-                blayout.NoInitialLayout = False
+                CObj(blayout).NoInitialLayout = False
             End If
             blayout._copy_from_conductor_paddings_restricted(CType(from_node.Tag, LayoutOM))
             blayout._clear_empty_modules()
@@ -358,7 +358,7 @@ Partial Public Class main
                                                 Dim _cjk = source_supply_for_for_item.TreeNode.Nodes.Count - 1
                                                 ' The copied supply goes in at the same supply index
                                                 ' it had in the source.
-                                                _cjk = CType(it, SwitchBoardOM).get_SuppliesIndexes(_switchboard_om.Switchboards.IndexOf(it))
+                                                _cjk = CType(it, SwitchBoardOM).SuppliesIndexes(_switchboard_om.Switchboards.IndexOf(it))
                                                 ' This is set only for the duration of the install
                                                 ' call and cleared right after it.
                                                 source_supply_for_for_item.given_node_for_create_switchboard_for_supply = it.TreeNode

@@ -45,7 +45,7 @@ Partial Public Class main
 	''' Overide_to_node is filled in place of a new node, and the unique-name check is then skipped.
 	''' </summary>
 	Public Function copy_floading_element(from_node As element, Optional allNodes As Boolean = True, Optional copyWithName As Boolean = False, Optional copySplitRCD As Boolean = False, Optional create_circuit As Boolean = True, Optional Overide_to_node As TreeNode = Nothing, Optional _downstream_db As Boolean = False, Optional ByRef mapping_to_from As Dictionary(Of TreeNode, TreeNode) = Nothing, Optional ByRef mapping_from_to As Dictionary(Of TreeNode, TreeNode) = Nothing, Optional copied_switchboards As List(Of db) = Nothing) As element
-		Dim root As Schematics.Primitives.root_container = _schematics_control._ptr_root
+		Dim root As PelmeRa.RootContainer = _schematics_control._ptr_root
 
 		Dim to_node As element
 		If Not Overide_to_node Is Nothing Then
@@ -187,7 +187,7 @@ Partial Public Class main
 
 
 			' If the source has downstream layers, the copy gets an initial layout.
-			If _has_downstream_layers(from_node) Then CType(paste_layout, GroupOM).NoInitialLayout = False
+			If _has_downstream_layers(from_node) Then CObj(paste_layout).NoInitialLayout = False
 			paste_layout._copy_from_conductor_paddings_restricted(from_node.Tag)
 			paste_layout._clear_empty_modules()
 			paste_layout.RemovePlaceHolders()
@@ -276,7 +276,7 @@ Partial Public Class main
 				paste_layout = paste_layout.clone
 				paste_layout.RemoveFigure()
 
-				doc = paste_layout.Document
+				doc = CType(paste_layout, CircuitOM).Document
 				If doc IsNot Nothing Then
 					TreeView1.DisableRedraw(doc, redraw_guid)
 				End If

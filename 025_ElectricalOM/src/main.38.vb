@@ -81,7 +81,7 @@ Partial Public Class main
         Dim NewTNP As New db
         Dim numcable As Integer
         Dim i As Integer = 0
-        NewTNP.type = (TreeNodeType.name)
+        NewTNP.type = (element.EnumType.ThreePhase)
         NewTNP.CPDPoles = 3
         NewTNP.CPDPolesIncomer = 3
         NewTNP.RCD_Backup = Me.Options.CheckBoxRCDBackUp.Checked
@@ -173,7 +173,7 @@ Partial Public Class main
                         ._element_mirror(sndr)
                     End If
                     .Key = key : .Name = name
-                    ._type = TreeNodeType.name 'note : before, it was forced to element because of a previously selected conductor OK
+                    ._type = element.EnumType.ThreePhase 'note : before, it was forced to element because of a previously selected conductor OK
                     ._kind = ns
                     ._TransformerInverter = ti
                     .StreetLight = sl
@@ -191,7 +191,7 @@ Partial Public Class main
                         ' 4, 7 are Black (14) and i = 2, 5, 8 are Gray (15).
                         For i = 0 To NewTNP.ways_value * 3 - 1
                             Dim ss As New spare
-                            ss.type = TreeNodeType.spare : ss._Description = Me.SpareTxt : ss.DC = toadd.DC : ss.CTE = toadd.CTE
+                            ss.type = element.EnumType.SinglePhase : ss._Description = Me.SpareTxt : ss.DC = toadd.DC : ss.CTE = toadd.CTE
                             If (i + 1) Mod 3 = 1 Then
                                 ss.Color = System.Drawing.Color.Sienna
                                 ss.ImageIndex = 13
@@ -228,7 +228,7 @@ Partial Public Class main
                             ' After a spare is replaced, the next two nodes (the L2 and L3 spares)
                             ' move to ind+1 and are removed, so the board uses a whole three-phase
                             ' position.
-                            If DirectCast(sndr, element).type = TreeNodeType.spare Then 'remove next spares 
+                            If DirectCast(sndr, element).type = element.EnumType.SinglePhase Then 'remove next spares 
                                 dbp.Nodes.RemoveAt(ind + 1) : dbp.Nodes.RemoveAt(ind + 1)
                             End If
                         End If
@@ -243,7 +243,7 @@ Partial Public Class main
             If Not NewTNP.BusBarTrunkingSystem Then
                 For i = 0 To NewTNP.ways_value * 3 - 1
                     Dim ss As New spare
-                    ss.type = treenodetype.spare : ss._Description = Me.SpareTxt : ss.DC = NewTNP.DC : ss.CTE = NewTNP.CTE
+                    ss.type = element.EnumType.SinglePhase : ss._Description = Me.SpareTxt : ss.DC = NewTNP.DC : ss.CTE = NewTNP.CTE
                     ' (i + 1) Mod 3 gives 1, 2 or 0 for the L1, L2 and L3 spares.
                     If (i + 1) Mod 3 = 1 Then
                         ss.Color = System.Drawing.Color.Sienna
@@ -303,7 +303,7 @@ Partial Public Class main
 
             If NewTNP.Parent IsNot Nothing AndAlso NewTNP.Parent.TreeNodeType = TreeNode.EnumTreeNodeType.name Then
                 Dim pnt As db = CType(NewTNP.Parent, db)
-                If pnt.kind <> "0" AndAlso CDbl(pnt.kind) < 100 AndAlso pnt.type = TreeNodeType.name AndAlso
+                If pnt.kind <> "0" AndAlso CDbl(pnt.kind) < 100 AndAlso pnt.type = element.EnumType.ThreePhase AndAlso
                         CType(pnt.ExtendedTag, GroupOM).Small3ph Then
                     ' The bridge and breadth changes run with _undo_active cleared on the new
                     ' board's Tag. It is set again right after them.

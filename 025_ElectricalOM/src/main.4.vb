@@ -451,7 +451,7 @@ Partial Public Class main
         ' The scan runs on a thread-pool task so it does not hold up the caller. A folder whose
         ' marker exists is skipped, and each failed delete is ignored.
         Task.Run(Sub()
-                     For Each dir In System.IO.Directory.GetDirectories(tempRoot, KeptFolderPrefix & "*")
+                     For Each dir As String In System.IO.Directory.GetDirectories(tempRoot, KeptFolderPrefix & "*")
                          Try
                              If System.IO.File.Exists(System.IO.Path.Combine(dir, KeptMarkerName)) Then Continue For
                              System.IO.Directory.Delete(dir, True)

@@ -395,7 +395,7 @@ skip_tot_dbs:
                 Else
                     DB.VoltsPhase = DirectCast(parent, db).VoltsThreePhase
                 End If
-            ElseIf DB.type = 1 AndAlso DB.IsPhPh AndAlso DB.SupplyConnection = supply.EnumSupplyConnection.three_phase Then
+            ElseIf DB.type = 1 AndAlso DB.IsPhPh AndAlso DB.SupplyConnection = supply.EnumSupplyConnection.Delta Then
                 If (TypeOf parent Is db) AndAlso DirectCast(parent, db).IsTransformer Then
                     DB.VoltsPhase = DirectCast(parent, db).getTransformer3PhVoltage
                 Else
@@ -450,7 +450,7 @@ skip_tot_dbs:
             db.FixCPDMultiplierForIn(DB, DB._useCPD)
 
             If DB.StreetLight AndAlso DB.IsMainStreetLight Then
-                DB.StreetLigtingCircuitType = If(Not DB.Highway, If(Not DB.StreetPublic, db.EnumStreetLigtingCircuitType.Private, db.EnumStreetLigtingCircuitType.Public), db.EnumStreetLigtingCircuitType.Highway)
+                DB.StreetLigtingCircuitType = If(Not DB.Highway, If(Not DB.StreetPublic, db.EnumStreetLigtingCircuitType.NonHighWay, db.EnumStreetLigtingCircuitType.NonHighWayPublicAccesible), db.EnumStreetLigtingCircuitType.Highway)
             ElseIf DB.IsStreetLightComponent AndAlso DB.Parent.TreeNodeType = TreeNode.EnumTreeNodeType.Distribution_Board Then
                 DB.StreetLigtingCircuitType = DirectCast(DB.Parent, db).StreetLigtingCircuitType
             End If
@@ -488,7 +488,7 @@ skip_tot_dbs:
                         tx_fact = (DB.TransformerVoltsPhase / DB.VoltsPhase) ^ 2
                     End If
                 Else
-                    tx_fact = (get3PhVoltsFrom1Ph(DB.TransformerVoltsPhase, If(DB._TransformerConnection <> 0, supply.EnumSupplyConnection.three_phase, supply.EnumSupplyConnection.single_phase)) / DB.VoltsThreePhase) ^ 2
+                    tx_fact = (get3PhVoltsFrom1Ph(DB.TransformerVoltsPhase, If(DB._TransformerConnection <> 0, supply.EnumSupplyConnection.Delta, supply.EnumSupplyConnection.Star)) / DB.VoltsThreePhase) ^ 2
                 End If
 
                 ' Removes the temperature correction from eff_R1. For example, 0.12 / (1 +
@@ -513,8 +513,8 @@ skip_tot_dbs:
 
                 Dim f_sc As Double
                 Dim tx_v = DB.TransformerVoltsPhase
-                If DB.type = 3 AndAlso DB._TransformerConnection = supply.EnumSupplyConnection.single_phase Then
-                    tx_v = get3PhVoltsFrom1Ph(DB.TransformerVoltsPhase, supply.EnumSupplyConnection.single_phase) / Math.Sqrt(3)
+                If DB.type = 3 AndAlso DB._TransformerConnection = supply.EnumSupplyConnection.Star Then
+                    tx_v = get3PhVoltsFrom1Ph(DB.TransformerVoltsPhase, supply.EnumSupplyConnection.Star) / Math.Sqrt(3)
                 End If
 
                 ' Prospective fault current is V/|Z|, with reactance scaled by the frequency
@@ -744,9 +744,9 @@ lb2:
                     End If
 
                     ' An explicit transformer earthing system overrides the inherited flags:
-                    ' TN-C-S clears all three, TT sets only TT, and IT sets only the second-fault
+                    ' TN clears all three, TT sets only TT, and IT sets only the second-fault
                     ' flag.
-                    If lc.EarthSysEffective = db.EnumEarthSys.TNCS Then
+                    If lc.EarthSysEffective = db.EnumEarthSys.TN Then
                         lc.IsTT = False
                         lc.EffectiveTTForIncomerReport = False
                         lc.EffectiveTxIsolated2ndEarthFault = False

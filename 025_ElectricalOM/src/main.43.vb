@@ -103,9 +103,9 @@ Partial Public Class main
             Dim nec_load As db.nec_loads = If(el.NECContLoad = True, parent.nec_load_cont, parent.nec_load_noncont)
             ' The NEC record receives the load three times: at weight 1, at df, and at df times
             ' the spare multiplier.
-            nec_load.AddLoad(l, el.pf, l, el.pf, l, el.pf, False, db.nec_loads.loadtype.motor, 1)
-            nec_load.AddLoad(l, el.pf, l, el.pf, l, el.pf, False, db.nec_loads.loadtype.nondf, el.df)
-            nec_load.AddLoad(l, el.pf, l, el.pf, l, el.pf, False, db.nec_loads.loadtype.dfspare, el.df * parent.SpareLoadMultiplier)
+            nec_load.AddLoad(l, el.pf, l, el.pf, l, el.pf, False, db.nec_loads.loadtype.single, 1)
+            nec_load.AddLoad(l, el.pf, l, el.pf, l, el.pf, False, db.nec_loads.loadtype.diversified, el.df)
+            nec_load.AddLoad(l, el.pf, l, el.pf, l, el.pf, False, db.nec_loads.loadtype.spare, el.df * parent.SpareLoadMultiplier)
         End If
     End Sub
 
@@ -117,7 +117,7 @@ Partial Public Class main
         Dim hasL1 As Boolean
         Dim hasL2 As Boolean
         Dim hasL3 As Boolean
-        If el.type = element.EnumBasicTypeOfElement.curve3ph Then
+        If el.type = element.EnumType.ThreePhase Then
             hasL1 = True
             hasL2 = True
             hasL3 = True

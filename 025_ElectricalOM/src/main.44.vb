@@ -157,7 +157,7 @@ Partial Public Class main
                             ' A category not listed here leaves warningsToUse as Nothing. Such a
                             ' warning is still counted and can still reach the critical list.
                             Select Case category
-                                Case EnumWarningCategories.General
+                                Case EnumWarningCategories.Calculation
                                     warningsToUse = supply.CalculationWarnings
                                 Case EnumWarningCategories.VoltageDrop
                                     warningsToUse = supply.VoltageDropWarnings
@@ -219,7 +219,7 @@ Partial Public Class main
 
                                     Dim warningsToUse As Hashtable = Nothing
                                     Select Case category
-                                        Case EnumWarningCategories.General
+                                        Case EnumWarningCategories.Calculation
                                             warningsToUse = supply.CalculationWarnings
                                         Case EnumWarningCategories.VoltageDrop
                                             warningsToUse = supply.VoltageDropWarnings

@@ -34,8 +34,8 @@ Partial Public Class main
                     Next
                 ElseIf spare.OccupiedBySwitchboard AndAlso spare.Switchboard IsNot Nothing Then
                     Dim swboard As SwitchBoardOM = spare.Switchboard
-                    If swboard.Phase = Phase.QuadrupolarBus Then
-                        ' On a quadrupolar bus, next_way is copied only from spares coloured
+                    If swboard.Phase = Phase.L1L2L3 Then
+                        ' On a three-phase switchboard, next_way is copied only from spares coloured
                         ' Sienna. On other phases it is always copied.
                         If (spare.Color = Color.Sienna) AndAlso swboard.TreeNode IsNot Nothing Then
                             CType(swboard.TreeNode, element).next_way = spare.next_way
@@ -57,7 +57,7 @@ Partial Public Class main
     Public Sub updateMultiSupplies(db As db)
         If db.isSwitchboard Then
             Dim freqMulti As Double = db.ActiveSupply.FreqXMultiplier
-            Dim swboard As SwitchBoardOM = TryCast(db.Treenode.Tag, SwitchBoardOM)
+            Dim swboard As SwitchBoardOM = TryCast(db.Tag, SwitchBoardOM)
             If swboard IsNot Nothing Then
                 Dim sum_i_par As New Complex32(0, 0)
                 Dim sum_i_par_phph_max As New Complex32(0, 0)
@@ -306,7 +306,7 @@ Partial Public Class main
 
     Private Shared Function _parallel_feeds(board As db) As List(Of db)
         Dim feeds As New List(Of db)
-        Dim swboard As SwitchBoardOM = TryCast(board.Treenode.Tag, SwitchBoardOM)
+        Dim swboard As SwitchBoardOM = TryCast(board.Tag, SwitchBoardOM)
         If swboard IsNot Nothing AndAlso board.ParallelSwitchesCount > 1 Then
             ' On a coupled switchboard, only the effective coupler board scans the closed boards.
             ' The others use ParallelDBsToCalc alone.

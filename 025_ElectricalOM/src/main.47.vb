@@ -295,7 +295,7 @@ Partial Public Class main
         If AdvancedCalcs Then
             TreeView1._net = BuildNetwork()
             TreeView1._net.SolveFaultWithCSparse()
-            _matrix_solved_nodes = TreeView1._net.Buses.Values.Select(Function(bus) CType(bus, Tree.TreeNode)).ToList
+            _matrix_solved_nodes = TreeView1._net.Buses.Values.Select(Function(bus) bus.Node).ToList
         Else
             ' Mesh data from an earlier advanced pass is cleared once and the list dropped, so
             ' later passes skip this step.
@@ -481,7 +481,7 @@ Partial Public Class main
                     If sup_others.Nodes(0).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db_node Then
                         main_db = sup_others.Nodes(0)
                     ElseIf sup_others.Nodes(0).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare_node Then
-                        Dim ss1 As spare = sup_others.Nodes(0)
+                        Dim ss1 As ElectricalOMCommon.spare = sup_others.Nodes(0)
                         If Not ss1.Switchboard Is Nothing AndAlso ss1.Switchboard.TreeNode.ParallelDBsToCalc Is Nothing Then
                             main_db = ss1.Switchboard.TreeNode
                             main_db._ParentForSchedules = ss1.Parent
@@ -599,7 +599,7 @@ Partial Public Class main
                 If CurrSupply.Nodes(0).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db_node Then
                     main_db = CurrSupply.Nodes(0)
                 ElseIf CurrSupply.Nodes(0).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare_node Then
-                    Dim ss1 As spare = CurrSupply.Nodes(0)
+                    Dim ss1 As ElectricalOMCommon.spare = CurrSupply.Nodes(0)
                     If Not ss1.Switchboard Is Nothing AndAlso ss1.Switchboard.TreeNode.ParallelDBsToCalc Is Nothing Then
                         main_db = ss1.Switchboard.TreeNode
                         main_db._ParentForSchedules = ss1.Parent
@@ -775,7 +775,7 @@ Partial Public Class main
                     Try
                         ' The HV device rating check applies only to supply method 4 on
                         ' three-phase supplies with HV protection.
-                        If ActiveSupply.UseHVProtection AndAlso ActiveSupply.VELROTEC_supply_method_index = 4 AndAlso ActiveSupply.type = EnumSupplyType.ThreePhases Then
+                        If ActiveSupply.UseHVProtection AndAlso ActiveSupply.VELROTEC_supply_method_index = 4 AndAlso ActiveSupply.type = supply.EnumType.ThreePhase Then
                             Dim devIn As DeviceIn = ActiveSupply.HVProtectionDeviceIn
                             If Not devIn Is Nothing Then
                                 Dim iir = devIn.Rating
@@ -928,7 +928,7 @@ Partial Public Class main
                                     If deviceBC < 0 Then deviceBC = ActiveSupply.EACProtectionDeviceIn.Icu415
                                 End If
                             Else
-                                If ActiveSupply.type = EnumSupplyType.ThreePhases Then
+                                If ActiveSupply.type = supply.EnumType.ThreePhase Then
                                     deviceBC = ActiveSupply.EACProtectionDeviceIn.Icu415
                                 Else
                                     deviceBC = ActiveSupply.EACProtectionDeviceIn.Icu240
@@ -1030,7 +1030,7 @@ Partial Public Class main
 
                                 Dim load_current As Double = 0
 
-                                If CurrSupply.type = EnumSupplyType.ThreePhases Then
+                                If CurrSupply.type = supply.EnumType.ThreePhase Then
                                     load_current = Math.Round(((renewable + CurrSupply.LoadKVA) * 1000) / (Math.Sqrt(3) * getVolts(ActiveSupply, 3, False)), 1)
                                 Else
                                     load_current = Math.Round(((renewable + CurrSupply.LoadKVA) * 1000) / (getVolts(ActiveSupply, 1, False)), 1)
@@ -1140,22 +1140,22 @@ Partial Public Class main
                     ' The MV cable check applies only to method 4 three-phase supplies that use an
                     ' MV cable. A missing cable, installation or size skips it, and any exception
                     ' is swallowed.
-                    If Not CurrSupply Is Nothing AndAlso CurrSupply._VELROTEC_supply_method_index = 4 AndAlso CurrSupply.type = EnumSupplyType.ThreePhases AndAlso ActiveSupply.UseMVCable Then
+                    If Not CurrSupply Is Nothing AndAlso CurrSupply._VELROTEC_supply_method_index = 4 AndAlso CurrSupply.type = supply.EnumType.ThreePhase AndAlso ActiveSupply.UseMVCable Then
                         mv_cables.init_mv_cables()
                         Try
                             If mv_cables.MVCables.ContainsKey(CurrSupply.MVCableID) Then
-                                Dim mvc As Cable = mv_cables.MVCables(CurrSupply.MVCableID)
+                                Dim mvc As ElectricalOMCommon.Data.Cables.Cable = mv_cables.MVCables(CurrSupply.MVCableID)
                                 If Not mvc Is Nothing Then
-                                    Dim inst As Cable.CableInstallation = mvc.getSelectedInstallation(ActiveSupply.MVCableInstallationMethod)
+                                    Dim inst As ElectricalOMCommon.Data.Cables.Cable.CableInstallation = mvc.getSelectedInstallation(ActiveSupply.MVCableInstallationMethod)
                                     If Not inst Is Nothing Then
-                                        Dim detSize As Cable.CableValue = inst.getSize(CurrSupply.MVCableSize)
+                                        Dim detSize As ElectricalOMCommon.Data.Cables.Cable.CableValue = inst.getSize(CurrSupply.MVCableSize)
 
                                         If Not detSize Is Nothing Then
                                             ' The design current starts from the transformer
                                             ' primary current, CT-adjusted as in the HV rating
                                             ' check. It is then scaled by HVRatingPercent and
                                             ' raised to the HV device rating if that is higher.
-                                            Dim cur = Math.Round(editsupply.PrimaryAmps(CurrSupply.TransformerKVA, ActiveSupply.PrimaryVoltage, ActiveSupply.get3phVFrom1phV(), ActiveSupply.type), 2)
+                                            Dim cur = Math.Round(supply.PrimaryAmps(CurrSupply.TransformerKVA, ActiveSupply.PrimaryVoltage, ActiveSupply.get3phVFrom1phV(), ActiveSupply.type), 2)
                                             If CurrSupply.UseCT Then
                                                 Dim ctr As Double = Math.Round(CurrSupply.CTR_Primary / CurrSupply.CTR_Secondary)
                                                 If ctr > 1 Then ctr = ctr / 1.3
@@ -1233,7 +1233,7 @@ Partial Public Class main
                                 Dim main_earth_timeforAdiabaticCheck As Double = 0
                                 Dim main_earth_ZsIefMin_RCD As Double = main_earth_adiabatic.getRCDTimeForMainEarthConductorAdiabaticCheck(CurrSupply.systima_paroxis_index = 1, True)
 
-                                main_earth_timeforAdiabaticCheck = Electrical2OMeditionPDFunctions.getTimeAtFaultByCurve(main_earth_adiabatic.DeviceInSC, main_earth_ZsIefMin, 1, main_earth_adiabatic.TimeAmperesCurve, main_earth_adiabatic.DeviceSettings, True, True, ActiveSupply.GetHVtoLVVoltageMultipier, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Calc, GlobalData.EnumCurvePurpose.EarthFault)
+                                main_earth_timeforAdiabaticCheck = Electrical2OMeditionPDFunctions.getTimeAtFaultByCurve(main_earth_adiabatic.DeviceInSC, main_earth_ZsIefMin, 1, main_earth_adiabatic.TimeAmperesCurve, main_earth_adiabatic.DeviceSettings, True, True, ActiveSupply.GetHVtoLVVoltageMultipier, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Calc, GlobalData.EnumCurvePurpose.Withstand)
                                 ' An RCD time of 0 or less means no RCD applies, so the curve time
                                 ' stands.
                                 If main_earth_ZsIefMin_RCD > 0 Then main_earth_timeforAdiabaticCheck = Math.Min(main_earth_timeforAdiabaticCheck, main_earth_ZsIefMin_RCD)
@@ -1584,7 +1584,7 @@ Partial Public Class main
         ' it stays Nothing.
         For Each sup As supply In TreeView1.Nodes
             If Not sup Is ActiveSupply Then
-                Dim t_db As spare = sup.getMainAutoSpareNode
+                Dim t_db As ElectricalOMCommon.spare = sup.getMainAutoSpareNode
                 If Not t_db Is Nothing AndAlso Not t_db.Switchboard Is Nothing Then
                     Dim sw_db As db = t_db.Switchboard.TreeNode
                     sw_db._ParentForSchedules = t_db.Parent
@@ -1800,7 +1800,7 @@ Partial Public Class main
         End If
 
         DisableAutoSave = False
-        UnderOpenCloseSwitchFunctionality = False
+        PelmeRa.RootContainer.UnderOpenCloseSwitchFunctionality = False
         _seq_after_calcs()
         Return True
 

@@ -52,15 +52,15 @@ Partial Public Class main
                 way.next_way = Math.Ceiling(phasenext_way - 0.1)
 
                 'in case of contactor
-                If way.type = ElectricalOMCommon.element.EnumFormulaPhaseType.ThreeP_Plus_N_Plus_E Then
+                If way.type = ElectricalOMCommon.element.EnumType.ThreePhase Then
                     ' Snaps the running position to this way's integer number, so the fractional
                     ' remainder from earlier ways is dropped.
                     phasenext_way = way.next_way
 
                 'in case of three phase db (MAKE THIS KIND OF CORRECTION ONLY IN SWITCHBOARDS)
-                ElseIf sw.type = ElectricalOMCommon.element.EnumFormulaPhaseType.ThreeP_Plus_N_Plus_E AndAlso sw.isSwitchboard AndAlso way.Index > 0 Then
+                ElseIf sw.type = ElectricalOMCommon.element.EnumType.ThreePhase AndAlso sw.isSwitchboard AndAlso way.Index > 0 Then
                     Dim cb As ElectricalOMCommon.element = way.Parent.Nodes(way.Index - 1)
-                    If cb.type = ElectricalOMCommon.element.EnumFormulaPhaseType.SinglePhase AndAlso ElectricalOMCommon.Electrical2OMeditionFunctions.IncreaseNextWayCheck(cb, way, Math.Ceiling(phasenext_way - 0.1)) Then
+                    If cb.type = ElectricalOMCommon.element.EnumType.SinglePhase AndAlso ElectricalOMCommon.Electrical2OMeditionFunctions.IncreaseNextWayCheck(cb, way, Math.Ceiling(phasenext_way - 0.1)) Then
                         ' Restarts the running position one third past the current way. A ceiling
                         ' of 4 gives 4.333, and this way's own number is pushed up by one.
                         phasenext_way = Math.Ceiling(phasenext_way - 0.1) + 1 - 2 / 3

@@ -131,15 +131,15 @@ motorUsage As Integer)
                 Return 0
             End If
         End If
-        ' In this category and in categories 8, 12, 13 and 14 the table values are used even on
-        ' industrial premises.
-        If kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories._11 Then 'Ανακυκλωτή
+        ' In this category and in the water heater, floor warming and storage heater categories the
+        ' table values are used even on industrial premises.
+        If kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories.Lighting Then
             If main1 IsNot Nothing Then main1.dfSaved = df14
             If main2 IsNot Nothing Then main2.dfSaved = df15
             For Each el13 As element In eles
                 If el13 IsNot main1 And el13 IsNot main2 Then el13.dfSaved = df16
             Next
-        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories._21 Then 'Πίεσης νερού
+        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories.HeatingAndPower Then
             If main1 IsNot Nothing Then
                 If b_is_industrial Then
                     If main1.Ib <= 10 Then
@@ -196,7 +196,7 @@ motorUsage As Integer)
                     End If
                 End If
             Next
-        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories._10 Then 'Συστοιχία Συνεδρίων, ..Πίεσης νερού
+        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories.CookingAppliance Then
             If main1 IsNot Nothing Then
                 If b_is_industrial Then
                     If main1.Ib <= 10 Then
@@ -252,7 +252,7 @@ motorUsage As Integer)
                     End If
                 End If
             Next
-        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories._9 Then 'Συστοιχία Διαμερισμάτων
+        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories.CookingApplianceWithSocket Then
             If main1 IsNot Nothing Then
                 If b_is_industrial Then
                     If main1.Ib <= 15 Then
@@ -309,7 +309,7 @@ motorUsage As Integer)
                     End If
                 End If
             Next
-        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories._8 Then 'Μάγειρεμα
+        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories.WaterHeatersInstantaneous Then
             If main1 IsNot Nothing Then
                 main1.dfSaved = df14cook
             End If
@@ -319,7 +319,7 @@ motorUsage As Integer)
             For Each el13 As element In eles
                 If el13 IsNot main1 And el13 IsNot main2 Then el13.dfSaved = df16cook
             Next
-        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories._12 Then 'νερο
+        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories.WaterHeatersThermostaticallyControlled Then
             If main1 IsNot Nothing Then
                 main1.dfSaved = df14water
             End If
@@ -329,7 +329,7 @@ motorUsage As Integer)
             For Each el13 As element In eles
                 If el13 IsNot main1 And el13 IsNot main2 Then el13.dfSaved = df16water
             Next
-        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories._13 Then 'Ανελκυστήρων
+        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories.FloorWarmingInstallations Then
             If main1 IsNot Nothing Then
                 main1.dfSaved = df14Elevators
             End If
@@ -339,7 +339,7 @@ motorUsage As Integer)
             For Each el13 As element In eles
                 If el13 IsNot main1 And el13 IsNot main2 Then el13.dfSaved = df16Elevators
             Next
-        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories._14 Then 'Ανανεωση Αερα
+        ElseIf kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories.StorageSpaceHeaters Then
             If main1 IsNot Nothing Then
                 main1.dfSaved = df14Ventilation
             End If
@@ -351,7 +351,7 @@ motorUsage As Integer)
             Next
         ElseIf kind.IsMotor Then
             If main1 IsNot Nothing Then
-                If motorUsage = 1 And kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories._5 Then
+                If motorUsage = 1 And kind.DiversityCategory = FinalCircuitType.EnumDiversityCategories.LiftMotors Then
                     main1.dfSaved = df14motorsVent
                 Else
                     main1.dfSaved = df14motors

@@ -436,11 +436,11 @@ Partial Public Class main
                 Else
                     ' In a distribution board, the removed circuit's positions are kept by spares:
                     ' one for an ordinary circuit, three for a distribution circuit.
-                    If CType(node, element).type = element.EnumElementType.OtherCircuit Then
+                    If CType(node, element).type = element.EnumType.SinglePhase Then
                         Dim _spare As New ElectricalOMCommon.spare()
                         parent_node.Nodes.Insert(node.Index, _spare)
                         nodes.RemoveWithCircuit(node)
-                    ElseIf CType(node, element).type = element.EnumElementType.Distibution_Circuit Then
+                    ElseIf CType(node, element).type = element.EnumType.ThreePhase Then
                         Dim _spare1 As New ElectricalOMCommon.spare()
                         Dim _spare2 As New ElectricalOMCommon.spare()
                         Dim _spare3 As New ElectricalOMCommon.spare()
@@ -478,22 +478,22 @@ Partial Public Class main
         ' phase it uses.
         Dim nodes_to_remove As UInt32 = 0
         Select Case phase
-            Case element.EnumPhase.L1
+            Case ElectricalOMCommon.Elements.Phase.L1
                 nodes_to_remove = 1
-            Case element.EnumPhase.L2
+            Case ElectricalOMCommon.Elements.Phase.L2
                 nodes_to_remove = 1
-            Case element.EnumPhase.L3
+            Case ElectricalOMCommon.Elements.Phase.L3
                 nodes_to_remove = 1
-            Case element.EnumPhase.L1L2
+            Case ElectricalOMCommon.Elements.Phase.L1L2
                 nodes_to_remove = 2
-            Case element.EnumPhase.L1L3
+            Case ElectricalOMCommon.Elements.Phase.L1L3
                 parent.Nodes.Insert(node_index, node)
                 parent.Nodes.RemoveAt(node_index + 1)
                 parent.Nodes.RemoveAt(node_index + 2)
                 Return
-            Case element.EnumPhase.L2L3
+            Case ElectricalOMCommon.Elements.Phase.L2L3
                 nodes_to_remove = 2
-            Case element.EnumPhase.L1L2L3
+            Case ElectricalOMCommon.Elements.Phase.L1L2L3
                 nodes_to_remove = 3
         End Select
         ' Example: inserting an L1L2L3 circuit at 2 puts it at 2. It then removes the three nodes

@@ -135,7 +135,7 @@ Partial Public Class main
             ' When the positions match, nothing moves and no undo step is recorded.
             If s_src <> s_trg Then
                 i = BeginUndo("Move above", True, False)
-                ln._do_move_internal(sPN, sN, sNN, targeted_element, dragged_element, p_trg, s_src, s_trg, p_src, True, bP, bN, bNN)
+                CObj(ln)._do_move_internal(sPN, sN, sNN, targeted_element, dragged_element, p_trg, s_src, s_trg, p_src, True, bP, bN, bNN)
 
                 If ln.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Circuit Then
                     Dim c As ElectricalOMCommon.db = CType(ln.TreeNode, ElectricalOMCommon.db)

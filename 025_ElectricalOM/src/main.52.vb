@@ -127,7 +127,7 @@ Partial Public Class main
                                     ' redraw and recalculation still run.
                                     If mav_parent <> mav_parent_index Then
                                         Dim gp1 As Integer = BeginUndo("Move below", True, False)
-                                        lay._do_move_internal(shift_arg2, shift_arg3, shift_arg4, dnode, tgnode, mav, mav_parent, mav_parent_index, mav_master, False, container1, container2, container3)
+                                        CObj(lay)._do_move_internal(shift_arg2, shift_arg3, shift_arg4, dnode, tgnode, mav, mav_parent, mav_parent_index, mav_master, False, container1, container2, container3)
 
 
                                         If lay.TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.circuit Then

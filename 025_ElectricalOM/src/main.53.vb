@@ -66,7 +66,7 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
             If TypeOf PropertyGrid.SelectedObject.OriginalObject Is SymbolPropertySchematicItems Then
                 Dim tsy As String = PropertyGrid.SelectedObject.OriginalObject._Shape._insert.Block.Name
                 Dim sy As Object = (PropertyGrid.SelectedObject.OriginalObject)._Shape
-                _schematics_control.RemoveDevice()
+                _schematics_control._ptr_root.RemoveDevice(_schematics_control._ptr_root._grip_selection_, _schematics_control._ptr_root._SelectionForActions)
                 _schematics_control.InsertSymbol(sy._insert.Block.Name, sy)
                 Exit Sub
             End If

@@ -113,7 +113,7 @@ Partial Public Class main
     ''' True only for Ph1, Ph2 or Ph3. Any other phase value counts as not single-phase.
     ''' </summary>
     Protected Function _single_ph(_ph As ElectricalOMCommon.Elements.Phase)
-        Return _ph = Phase.Ph1 OrElse _ph = Phase.Ph2 OrElse _ph = Phase.Ph3
+        Return _ph = ElectricalOMCommon.Elements.Phase.L1 OrElse _ph = ElectricalOMCommon.Elements.Phase.L2 OrElse _ph = ElectricalOMCommon.Elements.Phase.L3
     End Function
     ''' <summary>
     ''' Under a macro action pasting is always allowed. An empty paste slot or no selected node
@@ -137,9 +137,9 @@ Partial Public Class main
         ' onto a Ph2 circuit refused.
         If circ_omd IsNot Nothing AndAlso _single_ph(circ_omd.Phase) AndAlso Not _single_ph(Obj_tag.Phase) Then
             Return (TypeOf (node.Parent) Is Tree.TreeNode AndAlso CType(node.Parent, Tree.TreeNode).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db) AndAlso
-                If(CType(CType(CType(node.Parent, Tree.TreeNode), db), ElectricalOMCommon.element).type = ElectricalOMCommon.element.EnumDBType.circuit,
+                If(CType(CType(CType(node.Parent, Tree.TreeNode), db), ElectricalOMCommon.element).type = ElectricalOMCommon.element.EnumType.SinglePhase,
                     (node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db) AndAlso CType(node, db).IsInverter AndAlso TypeOf (Obj_tag.Treenode) Is element AndAlso Not CType(Obj_tag.Treenode, element).DC,
-                    circ_omd.Phase = Phase.Ph1
+                    circ_omd.Phase = ElectricalOMCommon.Elements.Phase.L1
                     )
         ElseIf circ_omd IsNot Nothing AndAlso Not _single_ph(circ_omd.Phase) AndAlso _single_ph(Obj_tag.Phase) Then
 

@@ -102,7 +102,7 @@ Partial Public Class main
             Try
 
 
-                Dim new_supply As supply = _schematics_control._ptr_root._create_new_supply(Nothing, New ActionEventArg, Functions._MainForm.paste(0), True)
+                Dim new_supply As supply = _schematics_control._ptr_root._create_new_supply(Nothing, New ActionEventArg("Create new supply", 0, Nothing), Functions._MainForm.paste(0), True)
                 ActiveSupply = new_supply
                 ' The new source's special devices are handled before its symbol is chosen.
                 new_supply.Tag.Source.HandleSpecialDeviceOne()

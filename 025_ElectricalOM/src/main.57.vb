@@ -113,13 +113,13 @@ Partial Public Class main
                                 ele.AHKmA = maindb.DeviceInIncomerSC.IDn_RCD(maindb.DeviceSettingsIncomer)
                                 ele.VELROTECTime = getRCDTime(maindb.DeviceInIncomerSC, ele.Ief, maindb.DeviceSettingsIncomer) * 1000
                             End If
-                        ElseIf maindb._useCPD() Then
+                        ElseIf maindb.useCPD() Then
                             ele._useCPD = True
                             ele._PDSCId = maindb.DeviceInSC.Id
                             ele.Inn = maindb.DeviceInSC.Rating
                             ele.protection_KA = maindb.DeviceInSC.Icu415
                             ele.VELROTECZs = maindb.VELROTECZe
-                            If maindb._useCPD() AndAlso maindb.DeviceInSC.IDn_RCD(maindb.DeviceSettings) > 0 Then
+                            If maindb.useCPD() AndAlso maindb.DeviceInSC.IDn_RCD(maindb.DeviceSettings) > 0 Then
                                 ele.AHKmA = maindb.DeviceInSC.IDn_RCD(maindb.DeviceSettings)
                                 ele.VELROTECTime = getRCDTime(maindb.DeviceInSC, ele.Ief, maindb.DeviceSettings) * 1000
                             End If

@@ -114,7 +114,7 @@ Partial Public Class main : Inherits System.Windows.Forms.Form
             End If
 
             If ElectricalCalc Then
-                .install_method = ElectricInstallation.EnumCableInstallationMethod.T
+                .install_method = element.EnumInstallationMethod.Other
                 .MethodCode = "G7_1"
             End If
             .install_method_code = "7/1/1"
@@ -266,7 +266,7 @@ Partial Public Class main : Inherits System.Windows.Forms.Form
                     .InstallationMethodNeedsComply = ""
                     .Class2 = True
                     .VoltDropPercentageUserDefined = 3
-                    .VoltDropSetting = element.VoltDropOptions.EnumVoltDropSetting.UserDefinedAtCurrentCalcs
+                    .VoltDropSetting = element.EnumVoltDropSetting.UserDefinedAtCurrentCalcs
                     .PVString = New element.PV
                     .PVString.Isc_stc = 14
                     .PVString.IMOD_MAX_OCPR = 25
@@ -325,13 +325,13 @@ Partial Public Class main : Inherits System.Windows.Forms.Form
                         _1phFC._CPDPoles = 2
                         If CType(db, element).type = 3 Then
                             If _1phFC.__color = Color.Sienna Then
-                                _1phFC._PhPh = Electrical2OMedition.Phase.PhEnum.L12
+                                _1phFC._PhPh = element.PhEnum.L12
                             ElseIf _1phFC.__color = Color.Black Then
-                                _1phFC._PhPh = Electrical2OMedition.Phase.PhEnum.L23
+                                _1phFC._PhPh = element.PhEnum.L23
                             ElseIf _1phFC.__color = Color.Gray Then
-                                _1phFC._PhPh = Electrical2OMedition.Phase.PhEnum.L31
+                                _1phFC._PhPh = element.PhEnum.L31
                             Else
-                                _1phFC._PhPh = Electrical2OMedition.Phase.PhEnum.L12
+                                _1phFC._PhPh = element.PhEnum.L12
                             End If
                         End If
 

@@ -51,7 +51,7 @@ Partial Public Class main
 
             new_db._PlanPrefix = SplitDBTxt
             new_db.RCD_Backup = Options.CheckBoxRCDBackUp.Checked
-            new_db.type = Electrical2OMeditionFunctions.enumDBType.DBTRESE
+            new_db.type = TypeEnum.SinglePhase
             new_db._isSplitDB = True
             new_db._HideConductor = True
             new_db._RCDIncomerId = ElectricalOMCommon.ProjectData.DefaultDeviceIdRCCB()
@@ -123,7 +123,7 @@ Partial Public Class main
                     End If
                     db_.Key = temp_key
                     db_.Name = temp_name
-                    db_._type = Electrical2OMeditionFunctions.enumDBType.DBTRESE
+                    db_._type = TypeEnum.SinglePhase
                     db_._kind = temp_kind
                     db_._TransformerInverter = temp_transformerInverter
                     db_.StreetLight = temp_StreetLight
@@ -143,7 +143,7 @@ Partial Public Class main
                         sp.DC = new_db.DC
                         sp.CTE = new_db.CTE
                         sp._Description = SpareTxt
-                        sp.type = Electrical2OMeditionFunctions.enumDBType.DBTRESE
+                        sp.type = TypeEnum.SinglePhase
                         new_db.Nodes.Add(sp)
                         element.SetNodeText(sp, False, Nothing, False)
                     Next
@@ -188,12 +188,12 @@ Partial Public Class main
                     sp.DC = new_db.DC
                     sp.CTE = new_db.CTE
                     sp._Description = SpareTxt
-                    sp.type = Electrical2OMeditionFunctions.enumDBType.DBTRESE
+                    sp.type = TypeEnum.SinglePhase
                     new_db.Nodes.Add(sp)
                     element.SetNodeText(sp, False, Nothing, False)
                 Next
 
-                If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB AndAlso DirectCast(TreeView1.SelectedNode, db).type = Electrical2OMeditionFunctions.enumDBType.DBTRESE Then
+                If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB AndAlso DirectCast(TreeView1.SelectedNode, db).type = TypeEnum.SinglePhase Then
                     new_db.__color = DirectCast(TreeView1.SelectedNode, db).Color
                 ElseIf TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB Then
                     FixColorForSwitchBoardInsetion(TreeView1.SelectedNode, new_db)

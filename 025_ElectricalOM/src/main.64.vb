@@ -68,7 +68,8 @@ Partial Public Class main
                        switchboard.getParallelProtectionWithDerating,
                        False,
                        1,
-                       switchboard
+                       switchboard,
+                       False
                        )
         switchboard.setDefault()
         setCableSymbolization(switchboard)

@@ -425,7 +425,7 @@ Partial Public Class main
             ' Only plain switchboards (kind "0") that are not busbar systems or sections are
             ' compacted.
             If Options.CheckBoxCompactedMode.Checked AndAlso InsertedelementIs.kind = "0" AndAlso InsertedelementIs.BusBarTrunkingSystem = False AndAlso InsertedelementIs.BusBarTrunkingSection = False Then
-                MakeDBCompacted(InsertedelementIs, True)
+                PDimportFunctions.MakeDBCompacted(InsertedelementIs, True)
             End If
             ' Sets Small3ph only when the global option is on; otherwise the group's value is left
             ' as it is.

@@ -49,7 +49,7 @@ Partial Public Class main
                         ' Stops at the first spare that is neither occupied by a switchboard nor
                         ' an empty phase-phase way. Otherwise j counts past that node, so on exit
                         ' j is the index of the first free way.
-                        If Not (objx.TreeNodeType <> TreeNode.EnumTreeNodeType.spare Or (TypeOf objx Is spare AndAlso (CType(objx, spare).OccupiedBySwitchboard OrElse CType(objx, spare).IsPhPh_EmptyWay()))) Then
+                        If Not (objx.TreeNodeType <> TreeNode.EnumTreeNodeType.spare Or (TypeOf objx Is ElectricalOMCommon.spare AndAlso (CType(objx, ElectricalOMCommon.spare).OccupiedBySwitchboard OrElse CType(objx, ElectricalOMCommon.spare).IsPhPh_EmptyWay()))) Then
                             Exit For
                         End If
                         j = j + 1
@@ -61,7 +61,7 @@ Partial Public Class main
                             Else
                                 MessageBox.Show("Δεν βρέθηκε ελεύθερη θέση.", "Σφάλμα", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
                             End If
-                            ContextMenuStrip3.Hide()
+                            TreeView1.ContextMenuStrip.Hide()
                             InsertToolStripMenuItem.HideDropDown()
                             TreeView1.Visible = True
                             Exit Sub
@@ -297,7 +297,7 @@ Partial Public Class main
                 NewDB._Description = CStr(planArgs(2))
             End If
 
-            NewDB.type = ElemType.db
+            NewDB.type = TypeEnum.SinglePhase
             ' 0.08 * 4.11 = 0.3288, which is about the 0.33 used for R1_1ph and R2.
             NewDB.R1 = 0.08 * 4.11
             NewDB.X1 = 0
@@ -310,7 +310,7 @@ Partial Public Class main
             ' The method code is derived from method 5 and stored in both code fields.
             If ElectricalCalc Then
                 NewDB.install_method = 5
-                NewDB.MethodCode = InstallationMethodToCode(5)
+                NewDB.MethodCode = "G7_1"
                 NewDB.install_method_code = NewDB.MethodCode
             End If
 
@@ -337,7 +337,7 @@ Partial Public Class main
                     NewDB.cable = 191
                     NewDB.Class2 = True
                     NewDB._CableShortDiscription = "Solar/S/Cu"
-                    NewDB._CableSymbolization = "2x1Cx1.5" & TextUnit.sq_milimeter_oc
+                    NewDB._CableSymbolization = "2x1Cx1.5mm²"
                     NewDB.s1 = 1.5
 
                     NewDB.VoltDropSetting = 1
@@ -377,7 +377,7 @@ Partial Public Class main
 
                 If tr.IsSplitPhase Then
                     NewDB.__color = SplitPhaseNewWayColor(tr)
-                ElseIf tr.type = ElemType.supply Then
+                ElseIf tr.type = TypeEnum.SinglePhase Then
                     NewDB.__color = tr.Color
                 Else
                     FixColorForSwitchBoardInsetion(tr, NewDB)
@@ -387,7 +387,7 @@ Partial Public Class main
                 If tr.IsTransformerAC AndAlso tr.TransformerCTE Then
                     'CTE TRANSFORMER
                     NewDB._CPDPoles = 2
-                    If tr.type = ElemType.element Then
+                    If tr.type = TypeEnum.ThreePhase Then
                         If NewDB.__color = Color.Sienna Then
                             NewDB._PhPh = 1
                         ElseIf NewDB.__color = Color.Black Then
@@ -430,7 +430,7 @@ Partial Public Class main
                         NewDB.Name = backupName
 
 
-                        NewDB._type = ElemType.db
+                        NewDB._type = TypeEnum.SinglePhase
                         NewDB._kind = elemNewkind
 
                         NewDB._TransformerInverter = is_inverter
@@ -442,7 +442,7 @@ Partial Public Class main
 
                         newColor = oldParent.Color
 
-                        If oldParent.type = ElemType.supply Then
+                        If oldParent.type = TypeEnum.SinglePhase Then
                             newColor = Color.Sienna
                             NewDB.__color = newColor
                         End If
@@ -480,11 +480,11 @@ Partial Public Class main
                                 ' Replacing a supply adds two spares after the new node. Both are
                                 ' inserted at idx+1, so Gray ends up before Black. For example,
                                 ' with idx 2 the order is NewDB at 2, Gray at 3, Black at 4.
-                                If oldParent.type = ElemType.supply Then
-                                    Dim spare1 As New spare
+                                If oldParent.type = TypeEnum.SinglePhase Then
+                                    Dim spare1 As New ElectricalOMCommon.spare
                                     spare1.Color = Color.Black
                                     pr.Nodes.Insert(idxOldNode + 1, spare1)
-                                    Dim spare2 As New spare
+                                    Dim spare2 As New ElectricalOMCommon.spare
                                     spare2.Color = Color.Gray
                                     pr.Nodes.Insert(idxOldNode + 1, spare2)
                                 End If
@@ -519,7 +519,7 @@ Partial Public Class main
                 ElseIf oldNode.TreeNodeType = TreeNode.EnumTreeNodeType.spare Then
                     ' A selected spare is replaced in place. Its index and parent are read before
                     ' it is removed.
-                    Dim oldNodeSpare As spare = CType(TreeView1.SelectedNode, spare)
+                    Dim oldNodeSpare As ElectricalOMCommon.spare = CType(TreeView1.SelectedNode, ElectricalOMCommon.spare)
 
                     Dim indexoldnodespare As Integer = CType(TreeView1.SelectedNode, TreeNode).Index
                     Dim oldnodeparent As db = CType(TreeView1.SelectedNode.Parent, db)
@@ -577,7 +577,7 @@ Partial Public Class main
             SkipExtensionForImportSpeed = False
             If Not UnderAutoLCGenerator Then EndUndo(undoId)
 
-            If Not main.ActiveAutoLayoutModeToolStripMenuItem.Checked Then
+            If Not Me.ActiveAutoLayoutModeToolStripMenuItem.Checked Then
                 NewDB.ExtendedTag.IsManualMode = True
             End If
 
@@ -599,7 +599,7 @@ Partial Public Class main
                     _schematics_control.ActiveDoc.Redraw(True)
                 End If
 
-                ContextMenuStrip3.Hide()
+                TreeView1.ContextMenuStrip.Hide()
                 InsertToolStripMenuItem.HideDropDown()
                 ' Redraw is re-enabled with the id returned when it was disabled.
                 _schematics_control._ptr_root.EnableRedraw(redrawId, True)

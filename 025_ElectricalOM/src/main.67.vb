@@ -78,7 +78,7 @@ Partial Public Class main
         Dim ptn As Tree.TreeNode = e.Node
         TreeView1.SelectedNode = ptn
 
-        Dim _spare As spare = TryCast(ptn, spare)
+        Dim _spare As ElectricalOMCommon.spare = TryCast(ptn, ElectricalOMCommon.spare)
         ' Occupied or _is_n spares never reach the supply logic below. Only occupied auto-node
         ' spares can activate, and every other case exits without a message.
         If _spare IsNot Nothing AndAlso (_spare.OccupiedBySwitchboard OrElse _spare._is_n) Then
@@ -157,7 +157,7 @@ end_it:
                 ' The symbol property is cleared only after the tabs are chosen, because the tab
                 ' choice reads it.
                 _schematics_control.ClearSymbolProperty(True)
-            ElseIf TypeOf TreeView1.SelectedNode Is spare Then
+            ElseIf TypeOf TreeView1.SelectedNode Is ElectricalOMCommon.spare Then
                 FinalCircuitEditor1.TabControl1.SelectedTab = FinalCircuitEditor1.TabPage1
             End If
             ' The handler is called with Nothing for sender and e, so it must not rely on either.
@@ -223,7 +223,7 @@ end_it:
     End Sub
 
     Private Sub ΣημειώσειςToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ΣημειώσειςToolStripMenuItem.Click
-        Dim n As New Notes
+        Dim n As New ProjectNotes
         n._main = Me
         n.ShowDialog(Me)
     End Sub
@@ -292,16 +292,16 @@ end_it:
                 Me.ContextMenuStrip2.Enabled = False
             End If
 
-            Me.Options.ProjectInfoControl1.Init(Me._ProjectData.ProjectInfo, Me, Opening_For_Options_Init)
+            Me.Options.ProjectInfoControl1.Init(Me.ProjectData.ProjectInfo, Me, Opening_For_Options_Init)
             ' Only the first Init call sees the opening flag.
             Opening_For_Options_Init = False
 
             ToolStripButtonRefreshCalcs.Checked = _schematics_control._ptr_root._Show_Calcs
-            If Me._ProjectData.BoardLabelSettings IsNot Nothing Then
-                DBCalcLabelsToolStripMenuItem.Checked = Me._ProjectData.BoardLabelSettings.Show
+            If Me.ProjectData.BoardLabelSettings IsNot Nothing Then
+                DBCalcLabelsToolStripMenuItem.Checked = Me.ProjectData.BoardLabelSettings.Show
             End If
 
-            ArcFlashLabelsToolStripMenuItem.Checked = Not Me._ProjectData.ArcFlashLabelsHidden 'The checked property is the opposite
+            ArcFlashLabelsToolStripMenuItem.Checked = Not Me.ProjectData.ArcFlashLabelsHidden 'The checked property is the opposite
 
             ' This is cleared before the layer and node selection below, so those changes are not
             ' handled as part of the project load.

@@ -159,7 +159,7 @@ Partial Public Class main
 
         ' The new board takes its ECS matrix from the old board's layout, so it keeps the same
         ' orientation.
-        _node._ecs_matrix = New Matrix([_old_out].Internal.ECSMatrix)
+        _node._ecs_matrix = New Matrix(CType(CType([_old_out], PelmeRa.Primitives.BaseOM).Internal.ECSMatrix, Matrix))
         _node.OrientationAvailable = True
     End Sub
 
@@ -178,10 +178,53 @@ Partial Public Class main
         If _old_circuit.IsManualMode Then
             Dim _move_p As gPoint = _old_circuit.Origin - _new_circuit.Origin
             _new_circuit.IsManualMode = True
-            _new_circuit.Origin = New gPoint(_new_db.ExtendedTag.Origin)
+            _new_circuit.Origin = New gPoint(CType(_new_db.ExtendedTag.Origin, gPoint))
             _new_circuit.Displacement = _move_p
             _new_circuit.RaiseDrawConductor()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Rebuilds a board after its change of phase, as _move_nodes rebuilds the boards below it: the
+    ''' devices at its old slot in a parent board are cleared, its children are detached, a copy of
+    ''' the board takes its slot under _parent, and the children are moved under the copy. The copy
+    ''' keeps the old board's orientation, layer and position and comes back in new_board, with undo
+    ''' still held off (_activate_for_undo turns it on). The parent's add/remove handler is held off
+    ''' only around the removal of the old board.
+    ''' </summary>
+    Private Sub _db_phase_change(_parent As ElectricalOMCommon.Tree.TreeNode, _board As db, _old_phase As Phase, disable_circuit_add_remove_handler As Boolean, local As Boolean, ByRef new_board As db)
+        Dim _parent_layout = _parent.ExtendedTag
+        Dim ix As Integer = _parent.Nodes.IndexOf(_board)
+        If TypeOf _parent Is db Then
+            Dim __index = _parent_layout._index_of(_board.ExtendedTag)
+            _parent_layout.RemoveAllDevices(_parent_layout._internal_index(__index), _old_phase, _parent_layout._side(__index))
+        End If
+
+        Dim _old_nodes As New List(Of ElectricalOMCommon.Tree.TreeNode)
+        Dim _children As List(Of ElectricalOMCommon.Tree.TreeNode) = Nothing
+        Dim _copy As ElectricalOMCommon.Tree.TreeNode = Nothing
+        Dim _ways_value As UInteger = If(_board.ways_factor, 3UI, 1UI)
+        _transfer_nodes_to_list(_board, _children, _old_nodes)
+        _copy_switchboard(_board, _copy)
+        new_board = CType(_copy, db)
+        _prepare_devices(new_board, _board)
+        _prepare_orientation(new_board, _board)
+        new_board._ways_value = _board._ways_value * _ways_value
+        new_board._prevent_undo_active = True
+
+        TreeView1.SkipTreeSelectEvent = True
+        If disable_circuit_add_remove_handler Then _parent_layout._disable_circuit_add_remove_handler = True
+        _parent.Nodes.RemoveWithoutDisposing(_board)
+        If disable_circuit_add_remove_handler Then _parent_layout._disable_circuit_add_remove_handler = False
+        _parent.Nodes.Insert(ix, new_board)
+        _move_nodes(new_board, _children, _old_nodes, local)
+        If _board.IsExpanded() Then new_board.Expand()
+        _handle_layers(_board, new_board)
+        _handle_layout(_board, new_board, _parent_layout)
+        ' The old tag is disposed last, because the layer and layout steps above still read from it.
+        _board.ExtendedTag.Dispose()
+        TreeView1.SkipTreeSelectEvent = False
+        TreeView1.SelectedNode = new_board
     End Sub
 
     ''' <summary>
@@ -319,7 +362,7 @@ Partial Public Class main
                 _new_db.ExtendedTag.DeleteConductors()
 
                 Dim vct As gPoint = _old_db.ExtendedTag.Origin - _new_db.ExtendedTag.Origin
-                _new_db.ExtendedTag.Origin = New gPoint(_old_db.ExtendedTag.Origin)
+                _new_db.ExtendedTag.Origin = New gPoint(CType(_old_db.ExtendedTag.Origin, gPoint))
                 _new_db.ExtendedTag.Displacement = vct
             End If
         End With

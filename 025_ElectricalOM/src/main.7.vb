@@ -215,7 +215,7 @@ Partial Public Class main
 
 
                         ' This project leaves ProjectsData before its parts are released.
-                        ProjectsData.Remove(Me)
+                        ElectricalOMCommon.Functions._GlobalData.ProjectsData.Remove(Me)
 
                         ' Paired with ResumePaint(Me, False) near the end of this block.
                         SuspendPaint(Me)
@@ -422,7 +422,7 @@ Partial Public Class main
 
                         Try
                             If PlanIfBuilt IsNot Nothing Then
-                                Plan._null()
+                                Plan.ReleaseResources()
                             End If
 
                         Catch ex As Exception
@@ -432,7 +432,7 @@ Partial Public Class main
                         If Not UKFormsStandAlone Then
 
                             Try
-                                If _schematics_control IsNot Nothing Then _schematics_control._null()
+                                If _schematics_control IsNot Nothing Then _schematics_control._ptr_root._dispose()
 
                             Catch ex As Exception
 

@@ -344,7 +344,7 @@ Partial Public Class main
         End If
         If board.ArcCalcIsolator IsNot Nothing Then
           ' The isolator label goes on the board shape, which is then refreshed.
-          SetArcLabelBoard(CType(board.Tag.Internal, CustomFeeder), board.ArcCalcIsolator)
+          SetArcLabelDB(CType(board.Tag.Internal, CustomFeeder), board.ArcCalcIsolator)
           RefreshBoardLabel(board, False)
         End If
       ElseIf TypeOf node Is element Then

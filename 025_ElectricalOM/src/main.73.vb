@@ -183,7 +183,7 @@ Partial Public Class main
         End If
         width = width * unit
         height = height * unit
-        prnt.paperSize = New Rectangle(0, 0, CType(height, Integer), CType(width, Integer))
+        prnt.paperSize = New System.Drawing.Rectangle(0, 0, CType(height, Integer), CType(width, Integer))
         ' Each margin is one fortieth of the paper side it lies along. Landscape A4 gives left and
         ' right 1169.3 / 40 ≈ 29, and top and bottom 826.8 / 40 ≈ 21.
         prnt.margins.Left = CInt(height / 40)

@@ -30,7 +30,7 @@ Partial Public Class main
         ' Any other list, including ImageList2 and ImageList5, ends at ImageList5, the smallest
         ' size, which disables further zoom-out. Tree_ZoomScale changes only once flag_load is
         ' set.
-        If flag_load Then Tree_ZoomScale -= 1
+        If flag_load Then ProjectData.Tree_ZoomScale -= 1
         TreeView1.BeginUpdate()
         ' The tree is drawn in Normal mode while refresh_tree rebuilds it, and the previous draw
         ' mode is restored afterwards.
@@ -105,11 +105,11 @@ Partial Public Class main
         Catch ex As Exception
         End Try
         Try
-            If ProjectInfo.LogoDir IsNot Nothing AndAlso ProjectInfo.LogoDir.Length > 0 Then
+            If ProjectData.ProjectInfo.LogoDir IsNot Nothing AndAlso ProjectData.ProjectInfo.LogoDir.Length > 0 Then
                 ' A stored logo path whose file cannot be found is cleared, so the frame does not
                 ' keep pointing to a missing file.
-                If FileExistsHelper.FileExists(ProjectInfo.LogoDir, 2000) = False Then
-                    ProjectInfo.LogoDir = ""
+                If FileExistsHelper.FileExists(ProjectData.ProjectInfo.LogoDir, 2000) = False Then
+                    ProjectData.ProjectInfo.LogoDir = ""
                 End If
             End If
             ' The frame is updated only when a page is selected. Errors here are swallowed and

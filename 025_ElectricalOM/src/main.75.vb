@@ -157,9 +157,9 @@ Partial Public Class main
 
     Protected Sub _handle_groups_post_op()
         If UndoObjectsHistory._recent_objects IsNot Nothing Then
-            Dim group_om As Primitives.GroupOM
+            Dim group_om As PelmeRa.Primitives.GroupOM
             For Each o In UndoObjectsHistory._recent_objects
-                group_om = TryCast(o, Primitives.GroupOM)
+                group_om = TryCast(o, PelmeRa.Primitives.GroupOM)
                 If group_om IsNot Nothing Then
                     group_om._restore_old_state()
                     If CBool(group_om.Internal.PendingPreparations) Then
@@ -173,15 +173,15 @@ Partial Public Class main
 
     Protected Sub _handle_final_circuits_post_op()
         If UndoObjectsHistory._recent_objects IsNot Nothing Then
-            Dim group_om As Primitives.GroupOM
-            Dim feeder_om As Primitives.FeederOM
+            Dim group_om As PelmeRa.Primitives.GroupOM
+            Dim feeder_om As PelmeRa.Primitives.FeederOM
             For Each o In UndoObjectsHistory._recent_objects
-                group_om = TryCast(o, Primitives.GroupOM)
-                feeder_om = TryCast(o, Primitives.FeederOM)
+                group_om = TryCast(o, PelmeRa.Primitives.GroupOM)
+                feeder_om = TryCast(o, PelmeRa.Primitives.FeederOM)
                 ' _recent_objects is expected to hold only groups, feeders and circuits. Any other
                 ' type throws an InvalidCastException in the DirectCast.
                 If group_om Is Nothing And feeder_om Is Nothing Then
-                    Dim final_circuit_om As Primitives.CircuitOM = DirectCast(o, Primitives.CircuitOM)
+                    Dim final_circuit_om As PelmeRa.Primitives.CircuitOM = DirectCast(o, PelmeRa.Primitives.CircuitOM)
                     ' Circuits without a group are skipped. A figure is added only when the group
                     ' is registered in the document.
                     If final_circuit_om.Group IsNot Nothing Then
@@ -423,7 +423,7 @@ Partial Public Class main
                 ' coupled-section loop keep only db nodes. Inverter boards also regrow their
                 ' LayoutOM after layout.
                 If CType(no, db).IsInverter Then
-                    CType(no.Tag, Primitives.LayoutOM).Regrow()
+                    CType(no.Tag, PelmeRa.Primitives.LayoutOM).Regrow()
                 End If
             Next
             EndUndo(n)
@@ -446,7 +446,7 @@ Partial Public Class main
             For Each fig In _schematics_control._multi_selections
                 Try
                     ' Figures whose tree node cannot be resolved are skipped without an error.
-                    only_its_boards.Add(DirectCast(CType(fig, VDFTypes.BaseShape).ref.TreeNode, Tree.TreeNode))
+                    only_its_boards.Add(DirectCast(CType(fig, PelmeRa.VDFTypes.BaseShape).ref.TreeNode, Tree.TreeNode))
                 Catch ex As Exception
                 End Try
             Next
@@ -473,14 +473,14 @@ Partial Public Class main
         Next
         ' below_left_out keeps only the nodes whose IsBoard is True.
         If below_left_out Then
-            boards = (From aa In boards Where aa.IsBoard).ToList
+            boards = (From aa In boards Where aa.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Board).ToList
         End If
         Return boards
     End Function
 
     Private Function _coupled_sections_of(ByVal n As ElectricalOMCommon.Tree.TreeNode) As List(Of Tree.TreeNode)
         Dim all As New List(Of Tree.TreeNode)
-        Dim sb As Primitives.SwitchBoardOM = TryCast(n.ExtendedTag, Primitives.SwitchBoardOM)
+        Dim sb As PelmeRa.Primitives.SwitchBoardOM = TryCast(n.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
         ' Nodes that are not switchboards, and switchboards that are not coupled, return an empty
         ' list.
         If sb Is Nothing OrElse Not sb.IsCoupled Then
@@ -489,7 +489,7 @@ Partial Public Class main
         ' True walks the previous switchboards and False walks the next ones, so the list holds
         ' the earlier sections first, then the later ones.
         For Each b As Boolean In {True, False}
-            Dim curr As Primitives.SwitchBoardOM
+            Dim curr As PelmeRa.Primitives.SwitchBoardOM
             If b Then
                 curr = sb._get_previous_switchboard()
             Else

@@ -53,7 +53,7 @@ Partial Public Class main
             ' Straightening applies only to feeders not yet straightened, under a straight board,
             ' allowed by _can_be_straightened, and whose first conductor is not in manual mode.
             ' Manual conductors keep the user's routing.
-            If cf IsNot Nothing AndAlso Not cf.ConductorStraightened AndAlso cct.Group IsNot Nothing AndAlso cct.Group.StraightLayout AndAlso RootContainer._can_be_straightened(cct) AndAlso Not DirectCast(cct.Conductor(0), Primitives.CustomVDFConductorOM).ManualMode Then
+            If cf IsNot Nothing AndAlso Not cf.ConductorStraightened AndAlso cct.Group IsNot Nothing AndAlso cct.Group.StraightLayout AndAlso RootContainer._can_be_straightened(cct) AndAlso Not DirectCast(cct.Conductor(0).Internal, PelmeRa.Primitives.PolyOM).ManualMode Then
                 RootContainer._straighten_by_its_board(cct)
             End If
         Catch
@@ -109,13 +109,13 @@ Partial Public Class main
         _collect_straightened_below(this_db, was_straight, 0)
         ' Downstream boards are taken out of manual mode first, so the run at the next line can
         ' reposition them.
-        lay._make_no_downstream_db_manual_mode(VDFTypes.FeederSide.None)
+        lay._make_no_downstream_db_manual_mode(VDFTypes.FeederSide.One)
         lay._RunLayout(True)
         ' When active auto layout is off, the board and its downstream boards are set to manual
         ' mode after the run, so later edits do not trigger a new layout of them.
         If Not ActiveAutoLayoutModeToolStripMenuItem.Checked Then
             board.ExtendedTag.IsManualMode = True
-            lay._make_downstream_db_manual_mode(VDFTypes.FeederSide.None)
+            lay._make_downstream_db_manual_mode(VDFTypes.FeederSide.One)
         End If
         ' Each feeder is re-straightened on its own, so one failure does not stop the rest.
         ' Feeders with a CircuitOM tag are straightened against their board; others straighten
@@ -134,7 +134,8 @@ Partial Public Class main
     End Sub
 
     Private Sub ToolStripButtonPaletteOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonPaletteOptions.Click
-        _schematics_control.PaletteOptions()
+        Dim palette = New ElectricalOMCommon.PaletteOptions(_schematics_control.ActiveDoc, "Schematics")
+        palette.ShowDialog(Me)
     End Sub
 
     Private Sub ToolStripButtonPrintVDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonPrintVDF.Click
@@ -207,14 +208,14 @@ Partial Public Class main
                     f.TextBox3.Text = CType(LayersComboBox.Items(LayersComboBox.SelectedIndex), Object)._sheetNo
                     f.TextBoxReference.Text = CType(LayersComboBox.Items(LayersComboBox.SelectedIndex), Object)._ref
                     Dim ref As String = f.TextBoxReference.Text
-                    Dim _f As Frame = _schematics_control._ptr_root._layers_frames_dictionary(_schematics_control.ActiveDoc.ActiveLayer)
+                    Dim _f As PelmeRa.Frame = _schematics_control._ptr_root._layers_frames_dictionary(_schematics_control.ActiveDoc.ActiveLayer)
                     f.TextBoxWidth.Text = _f._custom_size_width
                     f.TextBoxHeight.Text = _f._custom_size_height
                     f.CheckBoxScaleTitleBlock.Checked = _f._scale_title_block
                     ' The upper bound is the shorter of the checklist and the flag table, so each
                     ' index is valid in both.
-                    For i As Integer = 0 To Math.Min(f.CheckedListBoxScaleWithFrame.Items.Count, Frame.ScaleWithFlags.Length) - 1
-                        f.CheckedListBoxScaleWithFrame.SetItemChecked(i, (_f._scale_with_frame And Frame.ScaleWithFlags(i)) <> 0)
+                    For i As Integer = 0 To Math.Min(f.CheckedListBoxScaleWithFrame.Items.Count, PelmeRa.Frame.ScaleWithFlags.Length) - 1
+                        f.CheckedListBoxScaleWithFrame.SetItemChecked(i, (_f._scale_with_frame And PelmeRa.Frame.ScaleWithFlags(i)) <> 0)
                     Next
                     Dim p As MiviTro.Professional.vdPrimaries.vdLayer = TryCast(CType(LayersComboBox.Items(LayersComboBox.SelectedIndex), Object).Tag, MiviTro.Professional.vdPrimaries.vdLayer)
                     f._page = p
@@ -240,9 +241,9 @@ Partial Public Class main
                             Dim _swf As Integer = 0
                             ' Checked items are OR-ed into one mask. With items 0 and 2 checked,
                             ' the mask is ScaleWithFlags(0) Or ScaleWithFlags(2).
-                            For _swfind As Integer = 0 To Math.Min(f.CheckedListBoxScaleWithFrame.Items.Count, Frame.ScaleWithFlags.Length) - 1
+                            For _swfind As Integer = 0 To Math.Min(f.CheckedListBoxScaleWithFrame.Items.Count, PelmeRa.Frame.ScaleWithFlags.Length) - 1
                                 If f.CheckedListBoxScaleWithFrame.GetItemChecked(_swfind) Then
-                                    _swf = _swf Or Frame.ScaleWithFlags(_swfind)
+                                    _swf = _swf Or PelmeRa.Frame.ScaleWithFlags(_swfind)
                                 End If
                             Next
                             ' The project is marked unsaved only when the mask actually changed.
@@ -295,7 +296,7 @@ Partial Public Class main
                 ' Only a non-split board whose tag is both a CircuitOM and a LayoutOM is
                 ' reoriented.
                 If TypeOf db.ExtendedTag Is Primitives.CircuitOM AndAlso TypeOf db.ExtendedTag Is Primitives.LayoutOM Then
-                    _schematics_control._ptr_root._reorientate(TryCast(db.ExtendedTag, Primitives.LayoutOM), Layouts.LayoutModificationKind.RotateLeft, False, True)
+                    _schematics_control._ptr_root._reorientate(TryCast(db.ExtendedTag, Primitives.LayoutOM), Layouts.LayoutModificationKind.Left, False, True)
                 End If
             End If
         End If
@@ -306,7 +307,7 @@ Partial Public Class main
             Dim db As db = CType(TreeView1.SelectedNode, db)
             If db._isSplitDB = False Then
                 If TypeOf db.ExtendedTag Is Primitives.CircuitOM AndAlso TypeOf db.ExtendedTag Is Primitives.LayoutOM Then
-                    _schematics_control._ptr_root._reorientate(TryCast(db.ExtendedTag, Primitives.LayoutOM), Layouts.LayoutModificationKind.RotateRight, False, True)
+                    _schematics_control._ptr_root._reorientate(TryCast(db.ExtendedTag, Primitives.LayoutOM), Layouts.LayoutModificationKind.Right, False, True)
                 End If
             End If
         End If

@@ -57,8 +57,8 @@ Partial Public Class main
             err_no = err_no + 1
         Next
 
-        wrn.project = ProjectInfo.ProjectDescription
-        wrn.engineer = ProjectInfo.OfficeDesigner
+        wrn.project = ProjectData.ProjectInfo.ProjectDescription
+        wrn.engineer = ProjectData.ProjectInfo.OfficeDesigner
         wrn.warning_type = ToolStripComboBoxWarningsType.SelectedItem.ToString
         Me.Cursor = System.Windows.Forms.Cursors.Default
         wrn.ShowDialog(Me)
@@ -499,7 +499,7 @@ Partial Public Class main
         Me.Cursor = System.Windows.Forms.Cursors.Default
     End Sub
     Private Sub ActiveAutoLayoutModeToolStripMenuItem_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ActiveAutoLayoutModeToolStripMenuItem.CheckedChanged
-        Main_AutoLayoutMode = ActiveAutoLayoutModeToolStripMenuItem.Checked
+        ProjectData.Main_AutoLayoutMode = ActiveAutoLayoutModeToolStripMenuItem.Checked
     End Sub
 
     Private Sub MakeAllAutoModeLayoutToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MakeAllAutoModeLayoutToolStripMenuItem.Click, ΑνανέωσηΔιάταξηςΣελίδαςToolStripMenuItem.Click

@@ -259,18 +259,18 @@ Partial Public Class main
         ' CustomFeeder, otherwise it throws.
         Dim _circuit As PelmeRa.Primitives.CircuitOM = _db.ExtendedTag
 
-        CType(_circuit.Internal, PelmeRa.VDFTypes.CustomFeeder)._draw_ways(PelmeRa.VDFTypes.FeederSide.Primary)
+        CType(_circuit.Internal, PelmeRa.VDFTypes.CustomFeeder)._draw_ways(PelmeRa.VDFTypes.FeederSide.One)
         _circuit._recreate_db_labels()
 
         ' Only a FeederPair has a secondary side to redraw.
         If TypeOf (_circuit.Internal) Is PelmeRa.VDFTypes.FeederPair Then
-            CType(_circuit.Internal, PelmeRa.VDFTypes.FeederPair)._draw_ways(PelmeRa.VDFTypes.FeederSide.Secondary)
+            CType(_circuit.Internal, PelmeRa.VDFTypes.FeederPair)._draw_ways(PelmeRa.VDFTypes.FeederSide.Two)
         End If
 
         If TypeOf (_circuit) Is PelmeRa.Primitives.LeveledOM Then
             Dim _db_leveled As PelmeRa.Primitives.LeveledOM = _circuit
             For Each _fd In _db_leveled.LowerLevels
-                _fd._draw_ways(PelmeRa.VDFTypes.FeederSide.Primary)
+                _fd._draw_ways(PelmeRa.VDFTypes.FeederSide.One)
             Next
         End If
 

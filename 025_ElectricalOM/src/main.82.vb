@@ -81,21 +81,21 @@ Partial Class main
         new_db.Rvt_Key = swb.Rvt_Key
 
         new_db._isSwitchBoard = Not drv_is_swb
-        new_db._kind = TreeType.ArmoredCopperCable
+        new_db._kind = "0"
         If drv_is_swb Then
             new_db._ways_value = waysValue
             ' Each way starts empty. A type 3 way is a Sienna, Black and Gray spare triple, so
             ' 6 ways give 18 spares. Other types get one spare per way in swb's colour.
             For i As Integer = 0 To waysValue - 1
                 If swb.type = 3 Then
-                    Dim s0 As New spare With {.Color = Color.Sienna}
+                    Dim s0 As New ElectricalOMCommon.spare With {.Color = Color.Sienna}
                     new_db.Nodes.Add(s0)
-                    Dim s1 As New spare With {.Color = Color.Black}
+                    Dim s1 As New ElectricalOMCommon.spare With {.Color = Color.Black}
                     new_db.Nodes.Add(s1)
-                    Dim s2 As New spare With {.Color = Color.Gray}
+                    Dim s2 As New ElectricalOMCommon.spare With {.Color = Color.Gray}
                     new_db.Nodes.Add(s2)
                 Else
-                    Dim s As New spare With {.Color = swb.Color}
+                    Dim s As New ElectricalOMCommon.spare With {.Color = swb.Color}
                     new_db.Nodes.Add(s)
                 End If
 
@@ -111,7 +111,7 @@ Partial Class main
         ' so its custom label can be restored after it moves.
         Dim old_ways As New List(Of element)
         For Each v As element In swb.Nodes
-            If TypeOf v Is spare Then Continue For
+            If TypeOf v Is ElectricalOMCommon.spare Then Continue For
             Dim j_element As element = copy_any(v, True, True)
 
 
@@ -144,14 +144,14 @@ Partial Class main
             ' then inserted at the slot and the spares pushed behind it are removed, so it
             ' ends up at swb's old index.
             If swb.type = 1 Then
-                Dim s As New spare With {.__color = swb.Color}
+                Dim s As New ElectricalOMCommon.spare With {.__color = swb.Color}
                 ph.Nodes.Insert(e, s)
             Else
-                Dim s0 As New spare With {.__color = Color.Sienna}
+                Dim s0 As New ElectricalOMCommon.spare With {.__color = Color.Sienna}
                 ph.Nodes.Insert(e, s0)
-                Dim s1 As New spare With {.__color = Color.Black}
+                Dim s1 As New ElectricalOMCommon.spare With {.__color = Color.Black}
                 ph.Nodes.Insert(e + 1, s1)
-                Dim s2 As New spare With {.__color = Color.Gray}
+                Dim s2 As New ElectricalOMCommon.spare With {.__color = Color.Gray}
                 ph.Nodes.Insert(e + 2, s2)
             End If
 
@@ -197,15 +197,15 @@ Partial Class main
                 ' of its own colour. The first match is replaced by the child.
                 For h As Integer = 0 To new_db.Nodes.Count - 1
                     Dim double_exit_point As Boolean = False
-                    If TypeOf new_db.Nodes(h) Is spare Then
+                    If TypeOf new_db.Nodes(h) Is ElectricalOMCommon.spare Then
                         If g.type = 3 AndAlso h <= new_db.Nodes.Count - 3 Then
-                            If CType(new_db.Nodes(h), spare).Color = Color.Sienna AndAlso TypeOf new_db.Nodes(h + 1) Is spare AndAlso TypeOf new_db.Nodes(h + 2) Is spare Then
+                            If CType(new_db.Nodes(h), ElectricalOMCommon.spare).Color = Color.Sienna AndAlso TypeOf new_db.Nodes(h + 1) Is ElectricalOMCommon.spare AndAlso TypeOf new_db.Nodes(h + 2) Is ElectricalOMCommon.spare Then
 
                                 double_exit_point = True
 
                             End If
 
-                        ElseIf g.type = 1 AndAlso g.Color = CType(new_db.Nodes(h), spare).Color Then
+                        ElseIf g.type = 1 AndAlso g.Color = CType(new_db.Nodes(h), ElectricalOMCommon.spare).Color Then
                             double_exit_point = True
                         End If
                     End If
@@ -392,14 +392,14 @@ Partial Class main
             el.Remove()
 
             If el.type = 1 Then
-                Dim s As New spare With {.__color = el.Color}
+                Dim s As New ElectricalOMCommon.spare With {.__color = el.Color}
                 ph.Nodes.Insert(e, s)
             Else
-                Dim s0 As New spare With {.__color = Color.Sienna}
+                Dim s0 As New ElectricalOMCommon.spare With {.__color = Color.Sienna}
                 ph.Nodes.Insert(e, s0)
-                Dim s1 As New spare With {.__color = Color.Black}
+                Dim s1 As New ElectricalOMCommon.spare With {.__color = Color.Black}
                 ph.Nodes.Insert(e + 1, s1)
-                Dim s2 As New spare With {.__color = Color.Gray}
+                Dim s2 As New ElectricalOMCommon.spare With {.__color = Color.Gray}
                 ph.Nodes.Insert(e + 2, s2)
             End If
 

@@ -113,11 +113,11 @@ Partial Public Class main
                                             el1._phaseForSwitchBoard = "L1"
                                             CType(node, TreeNode).Nodes.RemoveAt(rootIndex)
                                             'add spares
-                                            Dim sp As New spare
+                                            Dim sp As New ElectricalOMCommon.spare
                                             sp.__color = Color.Black
                                             CType(node, TreeNode).Nodes.Insert(rootIndex, sp)
 
-                                            sp = New spare
+                                            sp = New ElectricalOMCommon.spare
                                             sp.__color = Color.Gray
                                             CType(node, TreeNode).Nodes.Insert(rootIndex, sp)
 

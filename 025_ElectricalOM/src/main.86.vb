@@ -52,7 +52,7 @@ Partial Public Class main
                 Dim countEl = Convert.ToInt32(ccid.NumericUpDownNoScrollFC.Value)
                 ' Boards come sorted ascending, which fixes the order the numbers are handed
                 ' out in.
-                Dim founds = _schematics_control._ptr_root.getAllBoards(MultiThreadDbs, RootContainer.BoardInfo.EnumSortingTypeForBoards.Ascending, Nothing, False)
+                Dim founds = _schematics_control._ptr_root.getAllBoards(MultiThreadDbs, RootContainer.BoardInfo.EnumSortingTypeForBoards.TreeLevel, Nothing, False)
                 Dim visited = New List(Of element)()
                 For Each board In founds
                     updateCableIDBoard(board, countDBs, countEl, ccid, visited)
@@ -195,7 +195,7 @@ Partial Public Class main
                 .WindowState = FormWindowState.Normal,
                 .StartPosition = FormStartPosition.Manual,
                 .FormBorderStyle = FormBorderStyle.None,
-                .Size = New Size(1, 1),
+                .Size = New System.Drawing.Size(1, 1),
                 .Location = New Point(100000, 100000),
                 .Text = "Updating...",
                 ._main = Me,

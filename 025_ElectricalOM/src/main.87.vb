@@ -448,11 +448,11 @@ Partial Public Class main
     Private Sub NormalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NormalToolStripMenuItem.Click, LoadTypesToolStripMenuItem.Click, EquipmentTagToolStripMenuItem.Click
 
         If sender Is NormalToolStripMenuItem AndAlso NormalToolStripMenuItem.Checked Then
-            _schematics_control.ColoringMethod = PelmeRa.SchematicsControl.EnumColoringMethod.None
+            _schematics_control.ColoringMethod = PelmeRa.SchematicsControl.EnumColoringMethod.Normal
             LoadTypesToolStripMenuItem.Checked = False
             EquipmentTagToolStripMenuItem.Checked = False
         ElseIf sender Is LoadTypesToolStripMenuItem AndAlso LoadTypesToolStripMenuItem.Checked Then
-            _schematics_control.ColoringMethod = PelmeRa.SchematicsControl.EnumColoringMethod.LoadType
+            _schematics_control.ColoringMethod = PelmeRa.SchematicsControl.EnumColoringMethod.LoadTypes
             NormalToolStripMenuItem.Checked = False
             EquipmentTagToolStripMenuItem.Checked = False
         ElseIf sender Is EquipmentTagToolStripMenuItem AndAlso EquipmentTagToolStripMenuItem.Checked Then
@@ -460,7 +460,7 @@ Partial Public Class main
             NormalToolStripMenuItem.Checked = False
             LoadTypesToolStripMenuItem.Checked = False
         Else
-            _schematics_control.ColoringMethod = PelmeRa.SchematicsControl.EnumColoringMethod.None
+            _schematics_control.ColoringMethod = PelmeRa.SchematicsControl.EnumColoringMethod.Normal
             NormalToolStripMenuItem.Checked = True
             LoadTypesToolStripMenuItem.Checked = False
             EquipmentTagToolStripMenuItem.Checked = False

@@ -82,7 +82,7 @@ Partial Public Class main
                 ' Arc labels are set again when not shown, or when no schematic label has been
                 ' recorded yet.
                 If Not _board_arc_label_shown(d.Tag.Internal) OrElse d.ArcCalcIsolator.SchematicLabelApplied = "" Then
-                    SetArcLabelBoard(d.Tag.Internal, d.ArcCalcIsolator)
+                    SetArcLabelDB(d.Tag.Internal, d.ArcCalcIsolator)
                 End If
             End If
 
@@ -119,7 +119,7 @@ Partial Public Class main
                         Dim arc = db.ArcCalcIsolator
                         If Not arc Is Nothing AndAlso arc.Active AndAlso arc.ShowInSchematic Then
                             Try
-                                SetArcLabelBoard(db.Tag.Internal, arc)
+                                SetArcLabelDB(db.Tag.Internal, arc)
                             Catch ex As Exception
                             End Try
                         End If
@@ -264,7 +264,7 @@ Partial Public Class main
 
                 Dim rulet As New List(Of TreeNode)
                 ' Only the tree selection is checked for spares.
-                If TreeView1.SelectedNode IsNot Nothing AndAlso TypeOf TreeView1.SelectedNode Is element AndAlso Not TypeOf TreeView1.SelectedNode Is spare Then
+                If TreeView1.SelectedNode IsNot Nothing AndAlso TypeOf TreeView1.SelectedNode Is element AndAlso Not TypeOf TreeView1.SelectedNode Is ElectricalOMCommon.spare Then
                     rulet.Add(Me.TreeView1.SelectedNode)
                 End If
                 If _schematics_control._multi_selections IsNot Nothing Then

@@ -92,7 +92,7 @@ Partial Public Class main
 
         Dim ok As RootContainer = _schematics_control._ptr_root
         Dim _dbs As List(Of db) = MultiThreadDbs
-        Dim closure As RootContainer.BoardInfo.EnumSortingTypeForBoards = RootContainer.BoardInfo.EnumSortingTypeForBoards.fromroot_to_leafs
+        Dim closure As RootContainer.BoardInfo.EnumSortingTypeForBoards = RootContainer.BoardInfo.EnumSortingTypeForBoards.TreeLevel
         Dim list As List(Of RootContainer.BoardInfo) = ok.getAllBoards(_dbs, closure, CType(Nothing, List(Of SingleSourceOM)), False)
         Dim d = New Dictionary(Of String, ElectricalOMCommon.element)
         Dim tar As List(Of db) = New List(Of db)

@@ -293,11 +293,11 @@ Partial Public Class main
         ' format.
         imgList.ImageSize = ImageList1.ImageSize
         imgList.ColorDepth = ImageList1.ColorDepth
-        ' Default palette for any scheme other than Colored.
+        ' Default palette for any scheme other than RedYellowBlue.
         Dim L1col As Color = Color.Sienna
         Dim L2col As Color = Color.Black
         Dim L3col As Color = Color.Gray
-        If colorscheme = ElectricalOMCommon.Electrical2OMeditionFunctions.EnumColorScheme.Colored Then
+        If colorscheme = ElectricalOMCommon.Electrical2OMeditionFunctions.EnumColorScheme.RedYellowBlue Then
             L1col = Color.DarkRed
             L2col = Color.DarkGoldenrod
             L3col = Color.DarkBlue

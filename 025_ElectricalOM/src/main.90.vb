@@ -34,28 +34,13 @@ Partial Public Class main
                         Next
                     End If
                     If _tied IsNot Nothing Then Return
-                    For Each _tc In _root._tie_connections
-                        If ReferenceEquals(_tc._move_on_sheet, _current) Then
-                            _tied = _tc._secondary
-                            ' _tied is always the tie's secondary. The name shown is the
-                            ' primary's, except when the node is the secondary JB on the sheet,
-                            ' where the secondary's own name is used.
-                            _name = _tc._primary.ExtendedTag.rvt_name
-                            Exit For
-                        ElseIf ReferenceEquals(_tc._secondary_jb_on_sheet, _current) Then
-                            _tied = _tc._secondary
-                            _name = _tc._secondary.rvt_name
-                            Exit For
-                        ElseIf ReferenceEquals(_tc._primary, _current) Then
-                            _tied = _tc._secondary
-                            _name = _tc._primary.ExtendedTag.rvt_name
-                            Exit For
-                        ElseIf ReferenceEquals(_tc._secondary, _current) Then
-                            _tied = _tc._secondary
-                            _name = _tc._primary.ExtendedTag.rvt_name
-                            Exit For
-                        End If
-                    Next
+                    ' The node counts as tied when its board is an end of a tie; the name shown lists the
+                    ' boards at the other ends.
+                    Dim _tied_to As String = _root._tied_to_text(TryCast(_current.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM))
+                    If _tied_to <> "" Then
+                        _tied = _current
+                        _name = _tied_to
+                    End If
                 End Sub
         _done(_node)
         If _tied Is Nothing Then Return False

@@ -416,7 +416,7 @@ Partial Public Class main
 
         'turning on or off, be the only way to color
         If StatusColoringToolStripMenuItem.Checked Then
-            _schematics_control.ColoringMethod = SchematicsControl.EnumColoringMethod.ByStatus
+            _schematics_control.ColoringMethod = SchematicsControl.EnumColoringMethod.Status
             NormalToolStripMenuItem.Checked = False
             LoadTypesToolStripMenuItem.Checked = False
             EquipmentTagToolStripMenuItem.Checked = False
@@ -436,7 +436,7 @@ Partial Public Class main
     ''' </summary>
     Private Sub _otherColoringMethodClicked(sender As Object, e As EventArgs)
         ' Unchecks the status item only when the coloring actually moved away from ByStatus.
-        If _schematics_control.ColoringMethod <> SchematicsControl.EnumColoringMethod.ByStatus Then StatusColoringToolStripMenuItem.Checked = False
+        If _schematics_control.ColoringMethod <> SchematicsControl.EnumColoringMethod.Status Then StatusColoringToolStripMenuItem.Checked = False
         StatusColoringChanged()
     End Sub
 
@@ -454,7 +454,7 @@ Partial Public Class main
     ''' </summary>
     Friend ReadOnly Property StatusColoringOn() As Boolean
         Get
-            Return _schematics_control IsNot Nothing AndAlso _schematics_control.ColoringMethod = SchematicsControl.EnumColoringMethod.ByStatus
+            Return _schematics_control IsNot Nothing AndAlso _schematics_control.ColoringMethod = SchematicsControl.EnumColoringMethod.Status
         End Get
     End Property
 

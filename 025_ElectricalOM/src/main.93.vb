@@ -158,10 +158,10 @@ Partial Public Class main
 
             .Add(New ToolStripSeparator)
             Dim i2 As New ToolStripMenuItem(If(en, "Statuses...", "Καταστάσεις..."))
-            AddHandler i2.Click, AddressOf _statusDefinitionBuilder
+            AddHandler i2.Click, AddressOf ShowElementStatusEditor
             .Add(i2)
             Dim iLookup As New ToolStripMenuItem(If(en, "Status lookup...", "Αναζήτηση κατάστασης..."))
-            AddHandler iLookup.Click, AddressOf _launchStatusLookup
+            AddHandler iLookup.Click, AddressOf ShowStatusLookup
             .Add(iLookup)
 
             Dim onElements As Boolean = targets.Count > 0

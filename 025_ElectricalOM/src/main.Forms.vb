@@ -135,6 +135,7 @@ Partial Public Class main
         If f Is Nothing OrElse f.IsDisposed Then Exit Sub
         f.BeginInvoke(New System.Action(Sub()
                                             If _seq_form IsNot f OrElse f.IsDisposed Then Exit Sub
+                                            f.RefreshForChange()
                                         End Sub))
     End Sub
     Private Sub _seq_tree_after_select(sender As Object, e As TreeViewEventArgs)
@@ -147,6 +148,7 @@ Partial Public Class main
         If el Is Nothing OrElse el Is f.el Then Exit Sub
         f.BeginInvoke(New System.Action(Sub()
                                             If _seq_form IsNot f OrElse f.IsDisposed OrElse mainUnderUndoRedo OrElse _seq_form.Form_isNotActive Then Exit Sub
+                                            f.SetElement(el)
                                         End Sub))
     End Sub
     ''' <summary>

@@ -64,7 +64,7 @@ Partial Public Class main
 
     Protected ActivityLogFileName As String
 
-    Private _switches_configuration_form As SwitchesConfigurationForm
+    Private _switches_configuration_form As PelmeRa.SwitchesConfigurationForm
     Public _ExtraDocsForm As ProjectNotes
     Public _UnderExport As Boolean
     Public _FinalCircuitEditor1 As FinalCircuitEditor
@@ -376,7 +376,7 @@ Partial Public Class main
     Private _seq_nodes As List(Of Object)
     Private _seq_kinds As List(Of Integer)
     Private _seq_fault_key As String
-    Private _seq_fault_cached As SchematicsControl.SequenceFault
+    Private _seq_fault_cached As PelmeRa.SchematicsControl.SequenceFault
 
     ''' <summary>
     ''' Nothing until assigned. Image is IDisposable, so images dropped from this array keep their

@@ -490,26 +490,14 @@ Partial Public Class main
         TreeView1.ForceSkipTreeSelectEvent = True
         Dim stdmsg As String = Nothing
         Try
-            ' _paste_replace_tied runs this callback. The callback removes sel from targ and
-            ' inserts it again, finds its switchboard in the active subsection, refreshes it
-            ' and returns it.
+            ' _paste_replace_tied runs this callback. The callback inserts a copy of the pasted
+            ' element at sel's slot in targ and returns the copy's switchboard.
             stdmsg = _schematics_control._ptr_root._paste_replace_tied(_tied, Function() As SwitchBoardOM
-                                                                                   ' subsections, spd refresh
-                                                                                   Dim _cl As element = Nothing
-                                                                                   If sel.SPD AndAlso sel.hasElementInstance Then
-                                                                                       _cl = sel.Clone(False)
-                                                                                   End If
-                                                                                   targ.Nodes.RemoveAt(sel.Index)
-                                                                                   targ.Nodes.Insert(sel.Index, sel)
-                                                                                   Dim _db_orig_selction = targ.MainDb
-                                                                                   ' subsections
-                                                                                   Dim _sc As SwitchBoardOM = ActiveDoc.SubSection.FindSwitchBoard(sel, True)
-
-
-
-                                                                                   Electrical2OMeditionFunctions.Refresh_db(_sc.ptr, True)
-
-
+                                                                                   ' The pasted copy goes in at the replaced board's slot; _paste_replace_tied removes the
+                                                                                   ' replaced board itself afterwards.
+                                                                                   Dim p_element As element = copy_any(Functions._MainForm.paste(0), True, False)
+                                                                                   targ.Nodes.Insert(sel.Index, p_element)
+                                                                                   Dim _sc As SwitchBoardOM = TryCast(p_element.ExtendedTag, SwitchBoardOM)
                                                                                    Return _sc
                                                                                End Function)
         Finally

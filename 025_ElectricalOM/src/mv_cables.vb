@@ -90,7 +90,7 @@ Public Module mv_cables
             init_mv_installations()
 
             ' Every cable created in this load shares this one CableCategory instance.
-            Dim myCableCategory As New CableCategory("MV Cables")
+            Dim myCableCategory As New ElectricalOMCommon.Data.Cables.CableCategory("MV Cables")
             ' B6 and B7 each add two cables, so one load yields seven entries in MVCables.
             Add_MV_CABLE_B2(myCableCategory)
             Add_MV_CABLE_B6(myCableCategory)
@@ -108,7 +108,7 @@ Public Module mv_cables
     ''' buried directly, 778 in single-way ducts, 1108 in air. It is registered under the
     ''' arrangement-specific keys only, never under plain InAir, BuriedDirectInGround or BuriedDuct.
     ''' </summary>
-    Public Sub Add_MV_CABLE_ElandBS7870_4_10(ByVal Category As CableCategory)
+    Public Sub Add_MV_CABLE_ElandBS7870_4_10(ByVal Category As ElectricalOMCommon.Data.Cables.CableCategory)
 
         Dim myCable As Cable
         Dim CableInstallation As Cable.CableInstallation
@@ -123,7 +123,7 @@ Public Module mv_cables
 
         myCable.Insulation = EnumCableInsulation.XLPE90
         ' This is the only Screened cable in this module. The others use None or Armour.
-        myCable.SheathType = EnumSheathType.Screened
+        myCable.SheathType = EnumSheathType.SheathCopper
         myCable.ConductorMaterial = EnumConductorMaterial.Copper
         myCable.Description = "Copper - BS7870-4.10 Cu/XLPE/MDPE 19/33 (36)kV Graphite Black UV Resistant"
         myCable.DescriptionShort = "Single-core BS7870-4.10 Cu/XLPE/MDPE - Cu"
@@ -169,7 +169,7 @@ Public Module mv_cables
     ''' arrangements and three in air. It needs MVCables and a filled MVInstallations. Calling it
     ''' again after init_mv_cables throws on the duplicate code.
     ''' </summary>
-    Public Sub Add_MV_CABLE_B2(ByVal Category As CableCategory)
+    Public Sub Add_MV_CABLE_B2(ByVal Category As ElectricalOMCommon.Data.Cables.CableCategory)
 
         Dim myCable As Cable
         Dim CableInstallation As Cable.CableInstallation
@@ -320,7 +320,7 @@ Public Module mv_cables
     ''' the same twelve sizes as the copper version, with aluminium values and 94 for both K fields.
     ''' The same preconditions and duplicate-code rule apply.
     ''' </summary>
-    Public Sub Add_MV_CABLE_B3(ByVal Category As CableCategory)
+    Public Sub Add_MV_CABLE_B3(ByVal Category As ElectricalOMCommon.Data.Cables.CableCategory)
 
         Dim myCable As Cable
         Dim CableInstallation As Cable.CableInstallation
@@ -461,7 +461,7 @@ Public Module mv_cables
     ''' arrangement-free installations. Both pass EnumInstallationPhase.SinglePhase, as the single-core
     ''' cables do.
     ''' </summary>
-    Public Sub Add_MV_CABLE_B6(ByVal Category As CableCategory)
+    Public Sub Add_MV_CABLE_B6(ByVal Category As ElectricalOMCommon.Data.Cables.CableCategory)
 
         Dim myCable As Cable
         Dim CableInstallation As Cable.CableInstallation
@@ -543,7 +543,7 @@ Public Module mv_cables
         myCable.Insulation = EnumCableInsulation.XLPE90
         ' SheathType is the only property besides Code and the descriptions that separates this
         ' cable from the non-armoured one above. Insulation, material and K fields are identical.
-        myCable.SheathType = EnumSheathType.Armour
+        myCable.SheathType = EnumSheathType.SWA
         myCable.ConductorMaterial = EnumConductorMaterial.Copper
         myCable.Description = "Copper - Armoured - Three-core cables with XLPE insulation - Rated voltage 3.6/6 kV to 18/30 kV"
         myCable.DescriptionShort = "Three-core XLPE Armoured - 3.6/6 kV to 18/30 kV - Cu"
@@ -607,7 +607,7 @@ Public Module mv_cables
     ''' Adds two three-core aluminium cables, non-armoured first and then armoured, each with the
     ''' three arrangement-free installations.
     ''' </summary>
-    Public Sub Add_MV_CABLE_B7(ByVal Category As CableCategory)
+    Public Sub Add_MV_CABLE_B7(ByVal Category As ElectricalOMCommon.Data.Cables.CableCategory)
 
         Dim myCable As Cable
         Dim CableInstallation As Cable.CableInstallation
@@ -684,7 +684,7 @@ Public Module mv_cables
         MVCables.Add(myCable.Code, myCable)
 
         myCable.Insulation = EnumCableInsulation.XLPE90
-        myCable.SheathType = EnumSheathType.Armour
+        myCable.SheathType = EnumSheathType.SWA
         myCable.ConductorMaterial = EnumConductorMaterial.Aluminium
         myCable.Description = "Aluminium  - Armoured - Three-core cables with XLPE insulation - Rated voltage 3.6/6 kV to 18/30 kV"
         myCable.DescriptionShort = "Three-core XLPE Armoured - 3.6/6 kV to 18/30 kV - Al"

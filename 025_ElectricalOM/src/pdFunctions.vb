@@ -225,9 +225,9 @@ Module pdFunctions
         Dim InrushDuration As Double = CType(tr, db)._TransformerInrushDuration
         Dim DeviceInActingDevice As Double
         If CType(tr, db).useIncomerSC Then
-            DeviceInActingDevice = getTimeAtFaultByCurve(CType(tr, db).DeviceInIncomerSC, InrushCurrent, 1, CType(tr, db).IncomersTimeAmperesCurve, CType(tr, db)._DeviceSettingsIncomer, False, True, 1, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.setting, GlobalData.EnumCurvePurpose.CPD_RELAY)
+            DeviceInActingDevice = getTimeAtFaultByCurve(CType(tr, db).DeviceInIncomerSC, InrushCurrent, 1, CType(tr, db).IncomersTimeAmperesCurve, CType(tr, db)._DeviceSettingsIncomer, False, True, 1, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Inrush, GlobalData.EnumCurvePurpose.CPD_RELAY)
         Else
-            DeviceInActingDevice = getTimeAtFaultByCurve(CType(tr, element).DeviceInSC, InrushCurrent, CType(tr, element).VoltageStepForFaultLevel, CType(tr, element).TimeAmperesCurve, CType(tr, element).DeviceSettings, False, True, 1, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.setting, GlobalData.EnumCurvePurpose.CPD_RELAY)
+            DeviceInActingDevice = getTimeAtFaultByCurve(CType(tr, element).DeviceInSC, InrushCurrent, CType(tr, element).VoltageStepForFaultLevel, CType(tr, element).TimeAmperesCurve, CType(tr, element).DeviceSettings, False, True, 1, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Inrush, GlobalData.EnumCurvePurpose.CPD_RELAY)
         End If
         If DeviceInActingDevice > InrushDuration Then
             Return True
@@ -256,7 +256,7 @@ Module pdFunctions
             If UpstreamCurve.Earth = False AndAlso DownstreamCurve.Earth = False AndAlso UpstreamCurve.IsHV = False AndAlso DownstreamCurve.IsHV = False Then
                 maxIsc = getSelectivityFaultLimit(maxIsc, 0)
             End If
-            Dim discriRes As Discrimination.DiscriminationResult = Discrimination.CheckDiscrimination(DownstreamCurve, UpstreamCurve, Discrimination.EnumDiscriminationType.CurrentDiscrimination, maxIsc)
+            Dim discriRes As Discrimination.DiscriminationResult = Discrimination.CheckDiscrimination(DownstreamCurve, UpstreamCurve, Discrimination.EnumDiscriminationType.TimeCurrent, maxIsc)
             If discriRes Is Nothing Then
                 Return False
             ElseIf discriRes.Result = Discrimination.DiscriminationResult.EnumDiscriminationResult.NoDiscrimination Then
@@ -1166,7 +1166,7 @@ FillRetList:
             ' order.
             If ll = 0 Then
                 If calcTimeAtPhaseFaultNeeded IsNot Nothing Then
-                    timeAtPhaseFault = getTimeAtFaultByCurve(device, Isc, volts_step, DirectCast(calcTimeAtPhaseFaultNeeded(0), TimeAmparesCurve), DirectCast(calcTimeAtPhaseFaultNeeded(1), List(Of DeviceIn.DeviceSettingContainer)), False, True, calcTimeAtPhaseFaultNeeded(2).GetHVtoLVVoltageMultipier, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.breackingCapacity,
+                    timeAtPhaseFault = getTimeAtFaultByCurve(device, Isc, volts_step, DirectCast(calcTimeAtPhaseFaultNeeded(0), TimeAmparesCurve), DirectCast(calcTimeAtPhaseFaultNeeded(1), List(Of DeviceIn.DeviceSettingContainer)), False, True, calcTimeAtPhaseFaultNeeded(2).GetHVtoLVVoltageMultipier, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Calc,
                                                                   GlobalData.EnumCurvePurpose.CPD_RELAY)
                 End If
 
@@ -1178,7 +1178,7 @@ FillRetList:
                 If device.DeviceFamelyType <> DeviceType.EnumDeviceInType.Fuse AndAlso ll > 1 AndAlso refIsc < device.LetThroughPoints(0).x AndAlso refIsc < device.LetThroughPoints(ll - 1).x Then
                     'calculates from time only
                     If calcTimeAtPhaseFaultNeeded IsNot Nothing Then
-                        timeAtPhaseFault = getTimeAtFaultByCurve(device, Isc, volts_step, DirectCast(calcTimeAtPhaseFaultNeeded(0), TimeAmparesCurve), DirectCast(calcTimeAtPhaseFaultNeeded(1), List(Of DeviceIn.DeviceSettingContainer)), False, True, calcTimeAtPhaseFaultNeeded(2).GetHVtoLVVoltageMultipier, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.breackingCapacity,
+                        timeAtPhaseFault = getTimeAtFaultByCurve(device, Isc, volts_step, DirectCast(calcTimeAtPhaseFaultNeeded(0), TimeAmparesCurve), DirectCast(calcTimeAtPhaseFaultNeeded(1), List(Of DeviceIn.DeviceSettingContainer)), False, True, calcTimeAtPhaseFaultNeeded(2).GetHVtoLVVoltageMultipier, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.Calc,
                                                                      GlobalData.EnumCurvePurpose.CPD_RELAY)
                     End If
                     Dim imin As Double = timeAtPhaseFault * Isc * Isc * MultipPP
@@ -1385,7 +1385,7 @@ FillRetList:
     ''' rounded to 4 decimals. Returns 0 when there is no curve for these settings.
     ''' </summary>
     Public Function getRCDTime(rcd As DeviceIn, Ief As Double, _settings As List(Of DeviceIn.DeviceSettingContainer)) As Double
-        Dim tempCurve As List(Of ElectricalOMCommon.CurvePoint) = rcd.get_HasRCDCurve(_settings)
+        Dim tempCurve As List(Of ElectricalOMCommon.CurvePoint) = rcd.HasRCDCurve(_settings)
         If tempCurve IsNot Nothing Then
             Return Math.Round(getIntersectionPointByCurvePoints(tempCurve, Ief), 4)
         End If

@@ -146,7 +146,7 @@ Partial Public Class reportview
         With main._schematics_control._ptr_root
             ' Boards come in distribution board order. When the project excludes inactive items,
             ' inactive boards are left out here.
-            For Each bi In .getAllBoards(main.MultiThreadDbs, RootContainer.BoardInfo.EnumSortingTypeForBoards.DistributionBoards, Nothing, main.ProjectData.ExcludeInactive)
+            For Each bi In .getAllBoards(main.MultiThreadDbs, RootContainer.BoardInfo.EnumSortingTypeForBoards.None, Nothing, main.ProjectData.ExcludeInactive)
                 ' Cables are collected only for cable schedules. For every other report type,
                 ' allcables is still passed on but stays empty.
                 If enumExcelTemplateType = ReportFromExcel.EnumExcelTemplateType.HL_CBL_SCHEDULES Then

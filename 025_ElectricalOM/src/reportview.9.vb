@@ -408,7 +408,7 @@ Partial Public Class reportview
                         AddDrawingSection(n, SubTitleNum, nextPage, progressV, TitleNum, pages, reportsToMerge, progress)
                     End If
 
-                    If Not DocExport AndAlso CType(n.Tag, reportview.EnumReportType) = reportview.EnumReportType.AttachedPdfReports Then
+                    If Not DocExport AndAlso CType(n.Tag, reportview.EnumReportType) = reportview.EnumReportType.AttachedPdfs Then
                         AddAttachedPdfsSection(n, SubTitleNum, nextPage, progressV, TitleNum, pages, reportsToMerge)
                     End If
                     Dim c1 = progressV

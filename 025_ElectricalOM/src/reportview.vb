@@ -86,7 +86,7 @@ Partial Public Class reportview
             Dim reportType As EnumReportType = CType(n.Tag, EnumReportType)
             Select Case reportType
                 Case EnumReportType.DiscriminationLetThrough
-                    curveType = ElectricalOMCommon.CurveViewer.CurveInstance.EnumCurveTypes.LetThroughEnergy
+                    curveType = ElectricalOMCommon.CurveViewer.CurveInstance.EnumCurveTypes.Letthrough
                 Case EnumReportType.DiscriminationCurrentLimiting
                     curveType = ElectricalOMCommon.CurveViewer.CurveInstance.EnumCurveTypes.CurrentLimiting
                 Case Else
@@ -245,9 +245,9 @@ Partial Public Class reportview
         Try
             Dim file = p.ToPdfFile(main.FILENAME_PATH)
             If file Is Nothing Then
-                ' Only a missing attached image is reported. Other kinds without a file are
+                ' Only a missing linked PDF is reported. Other kinds without a file are
                 ' dropped silently.
-                If p.Kind = ReportCustomPage.PageKind.AttachedImage Then
+                If p.Kind = ReportCustomPage.PageKind.LinkedPdf Then
                     ' The relative path is shown when set, otherwise the full path.
                     CustomPageProblems.Add(p.Description & ": " & If(en, "file not found", "δεν βρέθηκε το αρχείο") & " (" & If(p.RelativePath, p.FullPath) & ")")
                 End If

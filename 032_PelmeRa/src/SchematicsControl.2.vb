@@ -79,8 +79,8 @@ Partial Public Class SchematicsControl
             main.OpenedRoot = Nothing
             Root._finish_deserialization(Me, layersBox, tree)
         Else
-            Root.TreeView = tree
             Root.ResetControl(Me, layersBox)
+            Root.TreeView = tree
         End If
         ActiveDoc = Root._doc
     End Sub
@@ -429,7 +429,7 @@ Partial Public Class SchematicsControl
                     ' The name is built as path\name_number.dwg. For example, path "out",
                     ' filename "Panel" and number 3 give "out\Panel_3.dwg". An empty filename
                     ' falls back to the default document name set above.
-                    docComponent.Document.FileName = path & "\" & filename & "_" & CStr(from_selected_num) & ".dwg"
+                    docComponent.Document.FileName = System.IO.Path.Combine(path, filename & "_" & CStr(from_selected_num) & ".dwg")
                     Dim selection As New vdSelection()
                     For Each fig As vdFigure In docComponent.Document.Model.Entities
                         selection.Add(fig)

@@ -58,6 +58,7 @@ namespace DevExpress.XtraBars
         public BarItemLinkCollection Links { get; } = new BarItemLinkCollection();
         protected void OnChanged() => Changed?.Invoke(this, EventArgs.Empty);
         public void PerformClick() => PerformClick(null);
+        public void Refresh() => OnChanged();
         internal void PerformClick(BarItemLink link) { if (Enabled) ItemClick?.Invoke(this, new ItemClickEventArgs(this, link)); }
         internal virtual ToolStripItem CreateToolStripItem(BarItemLink link)
         {
@@ -110,6 +111,7 @@ namespace DevExpress.XtraBars
     {
         public BarItemLink Add(BarItem item) { var l = new BarItemLink(item); Add(l); return l; }
         public void AddRange(BarItem[] items) { foreach (var i in items) Add(i); }
+        public void Remove(BarItem item) { foreach (var l in this.Where(l => l.Item == item).ToList()) Remove(l); }
     }
     public class LinkPersistInfo
     {

@@ -143,6 +143,7 @@ Partial Public Class db
         FinalLoadInDB
         SpaceDensityInDB
         DownstreamDBLoad
+        undef
     End Enum
 
     Private Structure InrushNode

@@ -360,7 +360,7 @@ CableCoresToolStripMenuItem.Click, CableSizeToolStripMenuItem.Click,
                 arcRow.test = MidaTraCommon.Functions.ImageToByte(Me._main.Options.ProjectInfoControl1.PictureBoxLogo.Image, Nothing)
                 Dim _boundaryMM As String
 
-                If arc.BoundaryType <> MidaTraCommon.ArcCalc.EnumBoundaryType.OtherValue Then
+                If arc.BoundaryType <> MidaTraCommon.ArcCalc.EnumBoundaryType.Other Then
                     ' Meters are converted to millimetres, e.g. 0.305 m gives 305. When the call
                     ' returns a millimetre text through _boundaryMM, that text replaces the
                     ' computed value.
@@ -383,8 +383,8 @@ CableCoresToolStripMenuItem.Click, CableSizeToolStripMenuItem.Click,
 
                 ' The OtherValue boundary type switches the captions to live working and vicinity
                 ' zone wording.
-                arcRow.Rtext = If(arc.BoundaryType = MidaTraCommon.ArcCalc.EnumBoundaryType.OtherValue, "Live working zone:", "Restricted Approach:")
-                arcRow.Ltext = If(arc.BoundaryType = MidaTraCommon.ArcCalc.EnumBoundaryType.OtherValue, "Vicinity zone:", "Limited Approach:")
+                arcRow.Rtext = If(arc.BoundaryType = MidaTraCommon.ArcCalc.EnumBoundaryType.Other, "Live working zone:", "Restricted Approach:")
+                arcRow.Ltext = If(arc.BoundaryType = MidaTraCommon.ArcCalc.EnumBoundaryType.Other, "Vicinity zone:", "Limited Approach:")
 
                 Dim _mode = ""
                 Dim _color As Drawing.Color

@@ -326,7 +326,7 @@ Module load_data_oblatra
 
         ' AIR = free air, DIR = direct in ground, DUCT = in ducts; /1/1 single-phase, /2/3 three-phase.
         For Each g In {("AIR", 0), ("DIR", 1), ("DUCT", 2)}
-            For Each layout In {1, 3}
+            For Each layout As Integer In {1, 3}
                 Dim lk As String = g.Item1 & If(layout = 1, "/1/1", "/2/3")
                 TABLES(ltableName).add(lk, New ArrayList)
                 For Each r In rows

@@ -269,9 +269,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property cables() As System.Drawing.Bitmap
+        Friend ReadOnly Property cables() As String
             Get
-                Return CType(ResourceManager.GetObject("cables", resourceCulture), System.Drawing.Bitmap)
+                Return ResourceManager.GetString("cables", resourceCulture)
             End Get
         End Property
 
@@ -311,9 +311,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property cpctypes() As System.Drawing.Bitmap
+        Friend ReadOnly Property cpctypes() As String
             Get
-                Return CType(ResourceManager.GetObject("cpctypes", resourceCulture), System.Drawing.Bitmap)
+                Return ResourceManager.GetString("cpctypes", resourceCulture)
             End Get
         End Property
 

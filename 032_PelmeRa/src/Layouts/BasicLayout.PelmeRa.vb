@@ -1,11 +1,24 @@
 Namespace Layouts
     Partial Public MustInherit Class BasicLayout(Of SourceType As {New, Class, Primitives.FeederOM})
 
-        ''' <summary>The layout itself wires no events; subclasses add theirs.</summary>
+        ''' <summary>The source's tree node events (a board or circuit added under it, or removed) reach the layout's node entries.</summary>
         Public Overridable Sub _connect_handlers()
+            Dim f = TryCast(Source, Primitives.FeederOM)
+            If f Is Nothing Then Return
+            _disconnect_handlers()
+            AddHandler f.NodeAdded, AddressOf _AddNode
+            AddHandler f.NodeRemoved, AddressOf _NodeRemoved
+            AddHandler f.NodeRemovedNoDisposal, AddressOf _NodeRemovedNoDisposal
+            AddHandler f.NodeRemovedAt, AddressOf _NodeRemovedAt
         End Sub
 
         Public Overridable Sub _disconnect_handlers()
+            Dim f = TryCast(Source, Primitives.FeederOM)
+            If f Is Nothing Then Return
+            RemoveHandler f.NodeAdded, AddressOf _AddNode
+            RemoveHandler f.NodeRemoved, AddressOf _NodeRemoved
+            RemoveHandler f.NodeRemovedNoDisposal, AddressOf _NodeRemovedNoDisposal
+            RemoveHandler f.NodeRemovedAt, AddressOf _NodeRemovedAt
         End Sub
 
         Protected Shared Sub _join_node_with_circuit(_circuit As Primitives.CircuitOM, node As ElectricalOMCommon.Tree.TreeNode)

@@ -32,7 +32,7 @@ Namespace Layouts
                     If _switchboards.Item(i) IsNot Nothing Then
 
 
-                        Source.IncomerEarthHandler(_switchboards.Item(i).TreeNode, i)
+                        Source.IncomerEarthHandler(_switchboards.Item(i).TreeNode, CUInt(i))
                         ' The external connection on feeder side Two is reset after each supply's
                         ' source handler runs.
                         _reset_external_connection(Internal, i, 0, FeederSide.Two)
@@ -66,7 +66,7 @@ Namespace Layouts
                     If _switchboards.Item(i) IsNot Nothing Then
 
 
-                        Source.IncomerIsolatorHandler(_switchboards.Item(i).TreeNode, i)
+                        Source.IncomerIsolatorHandler(_switchboards.Item(i).TreeNode, CUInt(i))
                         _reset_external_connection(Internal, i, 0, FeederSide.Two)
                     End If
 
@@ -104,7 +104,7 @@ Namespace Layouts
                     If _switchboards.Item(i) IsNot Nothing Then
 
 
-                        Source.IncomerSCHandler(_switchboards.Item(i).TreeNode, i)
+                        Source.IncomerSCHandler(_switchboards.Item(i).TreeNode, CUInt(i))
                         _reset_external_connection(Internal, i, 0, FeederSide.Two)
                     End If
 
@@ -140,7 +140,7 @@ Namespace Layouts
                     If _switchboards.Item(i) IsNot Nothing Then
 
 
-                        Source.IncomerConductorHandler(_switchboards.Item(i).TreeNode, i)
+                        Source.IncomerConductorHandler(_switchboards.Item(i).TreeNode, CUInt(i))
                         _reset_external_connection(Internal, i, 0, FeederSide.Two)
                     End If
 

@@ -182,7 +182,7 @@ Namespace Layouts
             _check_undo()
             For i As Integer = 0 To _supplies.Length - 1
                 If _supplies.ActualStore(i) IsNot Nothing And i < _switchboards.Length AndAlso _switchboards(CUInt(i)) IsNot Nothing Then
-                    Source.IncomerSPDHandler(_switchboards(CUInt(i)).TreeNode, i)
+                    Source.IncomerSPDHandler(_switchboards(CUInt(i)).TreeNode, CUInt(i))
                     _reset_external_connection(Internal, CUInt(i), 0, VDFTypes.FeederSide.Two)
                 End If
             Next
@@ -206,7 +206,7 @@ Namespace Layouts
             _check_undo()
             For i As Integer = 0 To _supplies.Length - 1
                 If _supplies.ActualStore(i) IsNot Nothing And i < _switchboards.Length AndAlso _switchboards(CUInt(i)) IsNot Nothing Then
-                    Source.IncomerGEMCreaderHandler(_switchboards(CUInt(i)).TreeNode, i)
+                    Source.IncomerGEMCreaderHandler(_switchboards(CUInt(i)).TreeNode, CUInt(i))
                     _reset_external_connection(Internal, CUInt(i), 0, VDFTypes.FeederSide.Two)
                 End If
             Next

@@ -188,7 +188,14 @@ Namespace VDFTypes
             _prepared = True
         End Sub
 
-        Default Public Property Collapsed(idx As UShort)
+        ''' <summary>The row of devices at idx (callers index the arrangement by row).</summary>
+        Default Public ReadOnly Property Row(idx As UShort) As ExtendedLinkedList(Of BaseShape)
+            Get
+                Return _devices(idx)
+            End Get
+        End Property
+
+        Public Property Collapsed(idx As UShort)
             Get
                 Return _collapsed(idx)
             End Get

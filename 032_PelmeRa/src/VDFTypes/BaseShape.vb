@@ -227,8 +227,27 @@ Namespace VDFTypes
             If _label_one IsNot Nothing OrElse _label_two IsNot Nothing Then _label_insertion_points()
         End Sub
 
+        ''' <summary>
+        ''' A figure orders as the circuit it draws: by its owner's tree path (coord), entry by entry,
+        ''' a shorter matching prefix first, as Elements.Hierarchal orders circuits.
+        ''' </summary>
+        Public Function CompareTo(other As Primitives.ComparableBaseOM) As Integer
+            Dim a As Elements.IntRef() = If(ref Is Nothing, Nothing, ref.coord)
+            Dim b As Elements.IntRef() = If(other Is Nothing, Nothing, other.coord)
+            If a Is Nothing OrElse b Is Nothing Then Return 0
+            For i = 0 To Math.Min(a.Length, b.Length) - 1
+                Dim c = CUInt(a(i)._val).CompareTo(CUInt(b(i)._val))
+                If c <> 0 Then Return c
+            Next
+            Return a.Length.CompareTo(b.Length)
+        End Function
+
+        ''' <summary>True until the figure's preparations have run with it registered in a document.</summary>
+        Public Property PendingPreparations As Boolean = True
+
         Public Overridable Sub _preparations()
             _check_preparations()
+            If IsDocumentRegister Then PendingPreparations = False
         End Sub
 
         Public Overridable Sub _update()

@@ -161,7 +161,7 @@ Namespace VDFTypes
             nd._suppress_event = True
             ' The arrangement's default property decides for each way whether the list comes from
             ' _store or from _devices.
-            If alt_devices(_index) Then
+            If alt_devices.Collapsed(_index) Then
                 s = alt_devices._store(_index)
             Else
                 s = alt_devices._devices(_index)
@@ -186,7 +186,7 @@ Namespace VDFTypes
             Else
                 alt_devices = other._conductor_extensions_b
             End If
-            If alt_devices(_index) Then
+            If alt_devices.Collapsed(_index) Then
                 s = alt_devices._store(_index)
             Else
                 s = alt_devices._devices(_index)
@@ -211,7 +211,7 @@ Namespace VDFTypes
             Else
                 alt_devices = other._external_devices_b
             End If
-            If alt_devices(_index) Then
+            If alt_devices.Collapsed(_index) Then
                 s = alt_devices._store(_index)
             Else
                 s = alt_devices._devices(_index)
@@ -250,7 +250,7 @@ Namespace VDFTypes
             Dim _count As Integer
             For _count = 0 To _num - 1
                 If _devices._count > _count Then
-                    If Not _devices(_index + _count) Then
+                    If Not _devices.Collapsed(_index + _count) Then
                         result(_count) = Receiver._retrieve_devices_internal(_devices.ElementAtOrDefault(CInt(_index + _count)))
                     Else
                         result(_count) = Receiver._retrieve_devices_internal(_devices._store(_index + _count))
@@ -262,7 +262,7 @@ Namespace VDFTypes
         End Function
 
         Public Overridable Function _retrieve_external_devices(_index As UInt32, Optional side As FeederSide = FeederSide.One) As LinkedList(Of BaseShape)
-            If Not _external_devices(_index) Then
+            If Not _external_devices.Collapsed(_index) Then
                 Return Receiver._retrieve_devices_internal(_external_devices.ElementAtOrDefault(CInt(_index)))
             Else
                 Return Receiver._retrieve_devices_internal(_external_devices._store(_index))

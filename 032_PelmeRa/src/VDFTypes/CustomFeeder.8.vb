@@ -405,7 +405,7 @@ Namespace VDFTypes
         Public Overridable Sub _remove_all_devices_keep_collapsed(index As UShort, Optional side As FeederSide = FeederSide.One)
             _check_undo()
             _unhook_all_handlers_devices(index, side)
-            If _devices(index) Then
+            If _devices.Collapsed(index) Then
                 _devices._store(index) = New ExtendedLinkedList(Of BaseShape)
                 _conductor_extensions._store(index) = New ExtendedLinkedList(Of BaseShape)
             Else
@@ -454,8 +454,8 @@ Namespace VDFTypes
                 _external_devices._devices(index) = New ExtendedLinkedList(Of BaseShape)
                 _devices._store(index) = Nothing
                 _external_devices._store(index) = Nothing
-                _devices(index) = False
-                _external_devices(index) = False
+                _devices.Collapsed(index) = False
+                _external_devices.Collapsed(index) = False
                 If _remove_base Then
                     _conductor_extensions._devices(index) = New ExtendedLinkedList(Of BaseShape)
                 Else
@@ -489,9 +489,9 @@ Namespace VDFTypes
             End If
             _devices._devices(index) = New ExtendedLinkedList(Of BaseShape)
             _devices._store(index) = Nothing
-            _devices(index) = False
+            _devices.Collapsed(index) = False
             _external_devices._store(index) = Nothing
-            _external_devices(index) = False
+            _external_devices.Collapsed(index) = False
             _conductor_extensions._devices(index) = New ExtendedLinkedList(Of BaseShape)
             _reset_connections_suppress_event(index, FeederSide.One)
             Update()

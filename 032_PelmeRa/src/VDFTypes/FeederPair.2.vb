@@ -248,7 +248,7 @@ Partial Public Class FeederPair
             ' With _num = 0 the array is empty and the loop does not run.
             Dim _devices As Array = Array.CreateInstance(GetType(LinkedList(Of BaseShape)), _num)
             For i As Integer = 0 To _num - 1
-                If Not _devices_b(_index + i) Then
+                If Not _devices_b.Collapsed(_index + i) Then
                     _devices(i) = Receiver._retrieve_devices_internal(_devices_b(_index + i))
                 Else
                     _devices(i) = Receiver._retrieve_devices_internal(_devices_b._store(_index + i))
@@ -263,7 +263,7 @@ Partial Public Class FeederPair
         If side = FeederSide.One Then
             Return MyBase._retrieve_external_devices(_index, side)
         Else
-            If Not _external_devices_b(_index) Then
+            If Not _external_devices_b.Collapsed(_index) Then
                 Return Receiver._retrieve_devices_internal(_external_devices_b(_index))
             Else
                 Return Receiver._retrieve_devices_internal(_external_devices_b._store(_index))

@@ -542,7 +542,7 @@ Namespace VDFTypes
                 Case FeederSide.One
                     Return MyBase._expand_if_necessary(_index, FeederSide.One)
                 Case Else
-                    If _devices(_index) Then
+                    If _devices.Collapsed(_index) Then
                         _expand(_index, FeederSide.Two)
                         _expand(_index + 1, FeederSide.Two)
                         _expand(_index + 2, FeederSide.Two)
@@ -577,7 +577,7 @@ Namespace VDFTypes
                     ' The boolean from _devices_b picks whether the way's lists live in _store or
                     ' in _devices. Device and conductor-extension lists always move together, so
                     ' they stay paired by way index.
-                    If _devices_b(_from_index) Then
+                    If _devices_b.Collapsed(_from_index) Then
                         _devices_b._store(_to_index) = _devices_b._store(_from_index)
                         _conductor_extensions_b._store(_to_index) = _conductor_extensions_b._store(_from_index)
                         _reset_modules(_devices_b._store, 0)

@@ -60,7 +60,7 @@ Partial Public Class FeederPair
 			' The indexer reports whether the way is collapsed. A collapsed way keeps its devices
 			' in the store, so that list is copied instead of the active one. The same choice is
 			' made again for extensions and external devices.
-			If _l(_index) Then
+			If _l.Collapsed(_index) Then
 				_d = _l._store(_index)
 			Else
 				_d = _l._devices(_index)
@@ -91,7 +91,7 @@ Partial Public Class FeederPair
 				_l = _c._conductor_extensions_b
 			End If
 
-			If _l(_index) Then
+			If _l.Collapsed(_index) Then
 				_d = _l._store(_index)
 			Else
 				_d = _l._devices(_index)
@@ -118,7 +118,7 @@ Partial Public Class FeederPair
 				_l = _c._external_devices_b
 			End If
 
-			If _l(_index) Then
+			If _l.Collapsed(_index) Then
 				_d = _l._store(_index)
 			Else
 				_d = _l._devices(_index)
@@ -627,7 +627,7 @@ Partial Public Class FeederPair
 			' For a collapsed way only the store is replaced and the flag stays set, so the way
 			' remains collapsed. Otherwise the active lists are replaced. External devices are
 			' left in place either way.
-			If _devices_b(index) Then
+			If _devices_b.Collapsed(index) Then
 				_devices_b._store(CInt(index)) = New ExtendedLinkedList(Of BaseShape)
 				_conductor_extensions_b._store(CInt(index)) = New ExtendedLinkedList(Of BaseShape)
 			Else
@@ -685,10 +685,10 @@ Partial Public Class FeederPair
 				' cleared, so the way is shown expanded again.
 				_devices_b._devices(index) = New ExtendedLinkedList(Of BaseShape)
 				_devices_b._store(index) = Nothing
-				_devices_b(index) = False
+				_devices_b.Collapsed(index) = False
 				_external_devices_b._devices(index) = New ExtendedLinkedList(Of BaseShape)
 				_external_devices_b._store(index) = Nothing
-				_external_devices_b(index) = False
+				_external_devices_b.Collapsed(index) = False
 				If Not _remove_base Then
 					' The kept bridge returns to the first external slot of the now empty way,
 					' which is the only slot _remove_bridge checks.
@@ -745,11 +745,11 @@ Partial Public Class FeederPair
 				End If
 				_devices_b._devices(index) = New ExtendedLinkedList(Of BaseShape)
 				_devices_b._store(index) = Nothing
-				_devices_b(index) = False
+				_devices_b.Collapsed(index) = False
 				' The external active list is kept here; only its store and collapsed flag are
 				' reset, unlike the full removal, which empties it.
 				_external_devices_b._store(index) = Nothing
-				_external_devices_b(index) = False
+				_external_devices_b.Collapsed(index) = False
 				_conductor_extensions_b._devices(index) = New ExtendedLinkedList(Of BaseShape)
 				_reset_connections_suppress_event(index, side)
 				Update()

@@ -34,7 +34,7 @@ Partial Public Class FeederPair
                 ' When the indexer reports True for slot i, its devices come from _store instead
                 ' of _devices. Every element must be a Device; any other BaseShape makes For Each
                 ' throw InvalidCastException.
-                If _devices_b(CUShort(i)) Then
+                If _devices_b.Collapsed(CUShort(i)) Then
                     list = _devices_b._store(i)
                 Else
                     list = _devices_b._devices(i)
@@ -59,7 +59,7 @@ Partial Public Class FeederPair
             For i As Integer = 0 To _external_devices_b._devices.Length - 1
                 Dim list As LinkedList(Of BaseShape)
                 ' Same choice between _store and _devices as for the internal devices.
-                If _external_devices_b(CUShort(i)) Then
+                If _external_devices_b.Collapsed(CUShort(i)) Then
                     list = _external_devices_b._store(i)
                 Else
                     list = _external_devices_b._devices(i)
@@ -282,7 +282,7 @@ Partial Public Class FeederPair
 
 #Region "figures with dependent objects"
 
-    Public Overridable Sub _layout_dependents_figure(ByVal figure As CustomFigure, Optional ByVal side As FeederSide = FeederSide.One)
+    Public Overrides Sub _layout_dependents_figure(ByVal figure As CustomFigure, Optional ByVal side As FeederSide = FeederSide.One)
 
         Select Case side
 

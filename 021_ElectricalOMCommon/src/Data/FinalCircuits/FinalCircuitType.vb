@@ -78,6 +78,7 @@ Public Class FinalCircuitType
         <ComponentModel.Description("Auto Transformer")> AutoTransformer = 3
         <ComponentModel.Description("VSD/VFD")> VSD = 5
         Other = 4
+        STDLoad = 6
     End Enum
 
     ''' <summary>
@@ -103,6 +104,8 @@ Public Class FinalCircuitType
         NotSelected
         LightingPoint
         FinalCircuit
+        EMERGENCY_LIGHTING
+        aus_new_circuit
     End Enum
 
     <NonSerialized> Private _Xelement As XElement
