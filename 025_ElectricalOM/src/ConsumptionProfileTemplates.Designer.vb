@@ -267,8 +267,6 @@ Partial Class ConsumptionProfileTemplates
         Me.ImageList1.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList1.Images.SetKeyName(0, "Folder_Closed.png")
-        Me.ImageList1.Images.SetKeyName(1, "new_16x16.png")
         '
         'Panel1
         '

@@ -64,20 +64,6 @@ Partial Class MobileEOMImport
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList1.Images.SetKeyName(0, "DB_L1.png")
-        Me.ImageList1.Images.SetKeyName(1, "DB_L1L2L3.png")
-        Me.ImageList1.Images.SetKeyName(2, "DB_L2.png")
-        Me.ImageList1.Images.SetKeyName(3, "DB_L3.png")
-        Me.ImageList1.Images.SetKeyName(4, "FC_L1.png")
-        Me.ImageList1.Images.SetKeyName(5, "FC_L1L2L3.png")
-        Me.ImageList1.Images.SetKeyName(6, "FC_L2.png")
-        Me.ImageList1.Images.SetKeyName(7, "FC_L3.png")
-        Me.ImageList1.Images.SetKeyName(8, "mA.png")
-        Me.ImageList1.Images.SetKeyName(9, "Origin.png")
-        Me.ImageList1.Images.SetKeyName(10, "SPARE_L1.png")
-        Me.ImageList1.Images.SetKeyName(11, "SPARE_L2.png")
-        Me.ImageList1.Images.SetKeyName(12, "SPARE_L3.png")
-        Me.ImageList1.Images.SetKeyName(13, "Unconnected.png")
         '
         'ContextMenuStripElectricalDistribution
         '

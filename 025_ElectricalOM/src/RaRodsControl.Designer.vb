@@ -119,12 +119,6 @@ Partial Class RaRodsControl
         Me.imglRodsArrangement.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit
         Me.imglRodsArrangement.ImageStream = CType(resources.GetObject("imglRodsArrangement.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.imglRodsArrangement.TransparentColor = System.Drawing.Color.Transparent
-        Me.imglRodsArrangement.Images.SetKeyName(0, "RodArrangement2.png")
-        Me.imglRodsArrangement.Images.SetKeyName(1, "RodArrangement3.png")
-        Me.imglRodsArrangement.Images.SetKeyName(2, "RodArrangement4.png")
-        Me.imglRodsArrangement.Images.SetKeyName(3, "RodArrangement6.png")
-        Me.imglRodsArrangement.Images.SetKeyName(4, "RodArrangement8c.png")
-        Me.imglRodsArrangement.Images.SetKeyName(5, "RodArrangement8s.png")
         '
         'lblArrangement
         '

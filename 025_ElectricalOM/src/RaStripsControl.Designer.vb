@@ -143,11 +143,6 @@ Partial Class RaStripsControl
         imglStripsArrangement.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit
         imglStripsArrangement.ImageStream = CType(resources.GetObject("imglStripsArrangement.ImageStream"), System.Windows.Forms.ImageListStreamer)
         imglStripsArrangement.TransparentColor = System.Drawing.Color.Transparent
-        imglStripsArrangement.Images.SetKeyName(0, "strips_straight_run.png")
-        imglStripsArrangement.Images.SetKeyName(1, "strips_multiple_runs.png")
-        imglStripsArrangement.Images.SetKeyName(2, "strips_two_right_angle.png")
-        imglStripsArrangement.Images.SetKeyName(3, "strips_three_star.png")
-        imglStripsArrangement.Images.SetKeyName(4, "strips_four_cruciform.png")
         ' 
         ' nudSpacing
         ' 

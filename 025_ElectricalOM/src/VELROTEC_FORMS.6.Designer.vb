@@ -150,7 +150,6 @@ Partial Class VELROTEC_FORMS
         '
         Me.ImageList2.ImageStream = CType(resources.GetObject("ImageList2.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList2.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList2.Images.SetKeyName(0, "HMY_new6.png")
         '
         'SaveFileDialog1
         '

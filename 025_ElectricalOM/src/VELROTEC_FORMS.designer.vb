@@ -870,7 +870,6 @@ Partial Class VELROTEC_FORMS
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"),System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList1.Images.SetKeyName(0, "VELROTEC_COLOR.jpg")
         '
         'Panel_8
         '

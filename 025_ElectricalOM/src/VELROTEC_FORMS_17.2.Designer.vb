@@ -39,7 +39,6 @@ Partial Class VELROTEC_FORMS_17
         Me.ImageList1.ColorDepth = System.Windows.Forms.ColorDepth.Depth24Bit
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList1.Images.SetKeyName(0, "VELROTEC_COLOR.jpg")
         Me.Panel_6.BackColor = System.Drawing.Color.White
         Me.Panel_6.BackgroundImage = CType(resources.GetObject("Panel_6.BackgroundImage"), System.Drawing.Image)
         Me.Panel_6.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D

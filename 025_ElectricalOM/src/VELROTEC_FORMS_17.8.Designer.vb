@@ -84,7 +84,6 @@ Partial Class VELROTEC_FORMS_17
         ImageList2.ColorDepth = System.Windows.Forms.ColorDepth.Depth24Bit
         ImageList2.ImageStream = CType(resources.GetObject("ImageList2.ImageStream"), System.Windows.Forms.ImageListStreamer)
         ImageList2.TransparentColor = System.Drawing.Color.Transparent
-        ImageList2.Images.SetKeyName(0, "HMY_new6.png")
         SaveFileDialog1.FileName = "certificate.pdf"
         SaveFileDialog1.Filter = "PDF Files (*.pdf)|*.pdf"
         Panel1.Location = New System.Drawing.Point(93, 120)

@@ -104,8 +104,6 @@ Partial Class activation
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList1.Images.SetKeyName(0, "correct.png")
-        Me.ImageList1.Images.SetKeyName(1, "error.png")
         '
         'BackgroundWorker1
         '

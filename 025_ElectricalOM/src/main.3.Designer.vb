@@ -343,8 +343,6 @@ Partial Class main
         ImageList4.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
         ImageList4.ImageStream = CType(resources.GetObject("ImageList4.ImageStream"), System.Windows.Forms.ImageListStreamer)
         ImageList4.TransparentColor = System.Drawing.Color.Transparent
-        ImageList4.Images.SetKeyName(0, "TICK")
-        ImageList4.Images.SetKeyName(1, "X")
         SplitContainer2.BackColor = System.Drawing.Color.Silver
         SplitContainer2.Dock = System.Windows.Forms.DockStyle.Fill
         SplitContainer2.FixedPanel = System.Windows.Forms.FixedPanel.Panel1

@@ -55,23 +55,6 @@ Partial Class main
         Me.ImageListTabs.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
         Me.ImageListTabs.ImageStream = CType(resources.GetObject("ImageListTabs.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageListTabs.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageListTabs.Images.SetKeyName(0, "schematic.png")
-        Me.ImageListTabs.Images.SetKeyName(1, "I2t.png")
-        Me.ImageListTabs.Images.SetKeyName(2, "I2t_err.png")
-        Me.ImageListTabs.Images.SetKeyName(3, "discrimination.png")
-        Me.ImageListTabs.Images.SetKeyName(4, "reports.png")
-        Me.ImageListTabs.Images.SetKeyName(5, "details.png")
-        Me.ImageListTabs.Images.SetKeyName(6, "discrimination_error.png")
-        Me.ImageListTabs.Images.SetKeyName(7, "plan.png")
-        Me.ImageListTabs.Images.SetKeyName(8, "velrotec_tab_24.png")
-        Me.ImageListTabs.Images.SetKeyName(9, "panel_layout_icon2.png")
-        Me.ImageListTabs.Images.SetKeyName(10, "uk.png")
-        Me.ImageListTabs.Images.SetKeyName(11, "ae.png")
-        Me.ImageListTabs.Images.SetKeyName(12, "addc.png")
-        Me.ImageListTabs.Images.SetKeyName(13, "revit_icon.png")
-        Me.ImageListTabs.Images.SetKeyName(14, "warning_small_arc.png")
-        Me.ImageListTabs.Images.SetKeyName(15, "se_logo_24.png")
-        Me.ImageListTabs.Images.SetKeyName(16, "cable_tray.png")
         '
         'ToolStripContainer3
         '
@@ -354,7 +337,6 @@ Partial Class main
         Me.ImageListError.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
         Me.ImageListError.ImageStream = CType(resources.GetObject("ImageListError.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageListError.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageListError.Images.SetKeyName(0, "X")
         '
         'ToolStripButton3
         '
