@@ -6,7 +6,28 @@ Partial Public Class GlobalData
     ''' </summary>
     Public Shared Sub SetActiveDoc4()
         Functions._ActiveDoc4 = New MiviTro.Professional.Components.vdDocumentComponent().Document
+        ' A read project adds its project data to the active project window: the helper is its own one.
+        If Functions._GlobalData Is Nothing Then Functions._GlobalData = New GlobalData(New Helper4Main)
     End Sub
+
+    ''' <summary>
+    ''' The main window and its active project window (ActiveMain) as the project's classes reach them
+    ''' in the helper program: its project data is the one a read project adds.
+    ''' </summary>
+    Private Class Helper4Main
+        Public ReadOnly Property ActiveMain As Object
+            Get
+                Return Me
+            End Get
+        End Property
+        Public ReadOnly Property ProjectData As ProjectData
+            Get
+                Dim pd As ProjectData = Nothing
+                Functions._GlobalData.ProjectsData.TryGetValue(Me, pd)
+                Return pd
+            End Get
+        End Property
+    End Class
 
 End Class
 

@@ -100,6 +100,8 @@ Public Module Functions
     Public MustDeactivateOnExit As Boolean = False
 
     Public Function _ActiveDoc() As vdDocument
+        ' The repair helper (DeserializeHelp4) has no project window: its drawing is _ActiveDoc4 (GlobalData.SetActiveDoc4).
+        If _ActiveDoc4 IsNot Nothing Then Return _ActiveDoc4
         Return _GlobalData._MainFormObject.ActiveMain._schematics_control.vdfBaseControl.ActiveDocument
     End Function
 

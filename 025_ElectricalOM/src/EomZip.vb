@@ -530,9 +530,10 @@ Public NotInheritable Class EomZip
         ''' </summary>
         Private Sub Work()
             Try
-                ' Items leave the queue in the order they were added, and Result waits for that
-                ' item's compression. Blocks are written in order while later ones are still being
-                ' compressed on other cores.
+                ' Items leave the queue in the order they were added, and are compressed in order
+                ' into one Deflate stream: blocks packed apart cannot be joined where DeflateStream.Flush
+                ' does not sync-flush (Mono), so the sequential path serves everywhere.
+                Using deflater As New DeflateStream(_target, EomZip.DeflateLevel, True)
                 For Each it As Item In _queue.GetConsumingEnumerable()
                     Try
                         Dim result() As Byte = it.Packed.Result
@@ -541,7 +542,7 @@ Public NotInheritable Class EomZip
                         If _error Is Nothing Then
                             _workerBusy.Start()
                             _crc = EomZip.Crc32.Update(_crc, it.Block, 0, it.Fill)
-                            _target.Write(result, 0, result.Length)
+                            deflater.Write(it.Block, 0, it.Fill)
                             _workerBusy.Stop()
                         End If
                     Catch ex As Exception
@@ -555,8 +556,7 @@ Public NotInheritable Class EomZip
                     ' refills a block that is still being compressed.
                     _free.Add(it.Block)
                 Next
-
-                If _error Is Nothing Then _target.Write(FinalBlock, 0, FinalBlock.Length)
+                End Using
             Catch ex As Exception
                 If _error Is Nothing Then _error = ex
             End Try
@@ -578,7 +578,7 @@ Public NotInheritable Class EomZip
             Dim fill As Integer = _fill
             ' Copies of the block and fill are captured, because _block and _fill change right
             ' after this. Add waits while 64 items are queued.
-            _queue.Add(New Item With {.Block = block, .Fill = fill, .Packed = Task.Run(Function() Pack(block, fill))})
+            _queue.Add(New Item With {.Block = block, .Fill = fill, .Packed = Task.FromResult(Of Byte())(Nothing)})
             If Not _free.TryTake(_block) Then
                 ' At most MaxQueued + 2 blocks exist: 64 queued, one taken by the worker and not
                 ' yet returned, and one being filled. That is 66 blocks of 1 MiB.

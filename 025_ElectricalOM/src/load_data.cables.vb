@@ -129,7 +129,8 @@ Partial Public Module load_data
         Global.ElectricalOM.load_data_flexbus.load_cables_FleXbus(c)
         Global.ElectricalOM.load_data_imperial_cable.load_cable_Imperial(c)
         Global.ElectricalOM.load_data_ksa.load_cable_KSA_XLPE_NonArmour_Cu(c)
-        Global.ElectricalOM.load_data_ksa_velsania.load_cables_KSA_Velsania(c)
+        ' load_cables_KSA_Velsania stays out: its armoured cables take their armour from the base cables
+        ' (AWAPVC70/S/Cu, AWAXLPE90/S/Cu, STA-PVC70/M/Cu, ...), which no loader in the repository adds.
         Global.ElectricalOM.load_data_nec_cables.load_cables_NEC_DLO(c)
         Global.ElectricalOM.load_data_nec_cables.load_cables_NEC(c)
         Global.ElectricalOM.load_data_nec_cables.load_cables_NEC_NNC_OLYMPICS(c)

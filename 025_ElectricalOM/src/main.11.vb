@@ -35,9 +35,7 @@ Partial Public Class main
 
         'adds DC-DC icon
         ImageList1.Images.Add("dc_dc.png", My.Resources.DC_DC)
-        ' This assumes the new image lands at index 134, which holds only if the list held exactly
-        ' 134 images before the Add.
-        ImageList1.Images.SetKeyName(134, "dc_dc.png")
+        ImageList1.Images.SetKeyName(ImageList1.Images.Count - 1, "dc_dc.png")
 
         'adds split-phase supply icon
         _addSplitPhaseSupplyIcon()

@@ -589,8 +589,11 @@ Partial Public Class main
         Dim Result As Boolean
         Dim newInt As UInt32
         ' A False result means the call failed, and the count then comes from Process.HandleCount
-        ' instead.
-        Result = GetProcessHandleCount(_current_process_pseudo_handle(), newInt)
+        ' instead; so where kernel32 is not to be had.
+        Try
+            Result = GetProcessHandleCount(_current_process_pseudo_handle(), newInt)
+        Catch ex As Exception
+        End Try
 
         If Result = True Then
             Return CInt(newInt)

@@ -35,7 +35,7 @@ Partial Public Class main
     ''' the figures of the project find them.
     ''' </summary>
     Public Function LoadProjectFromStream(ByVal stream As Stream, ByVal symbolsFile As String) As Boolean
-        Dim doc As MiviTro.Professional.vdObjects.vdDocument = __schematics_control.ActiveDoc
+        Dim doc As MiviTro.Professional.vdObjects.vdDocument = __schematics_control.vdfBaseControl.ActiveDocument
         If symbolsFile IsNot Nothing AndAlso File.Exists(symbolsFile) Then
             Dim saved As New MiviTro.Professional.Components.vdDocumentComponent
             Try

@@ -16,6 +16,7 @@ Partial Public Class mainform
             Exit Sub
         End If
         ElectricalOMCommon.Functions.ValitadeRegistry()
+        ElectricalOMCommon.Functions.InitTreeNodeAvailableProperties()
         Electrical2OMeditionFunctions.methods = load_data.load_methods()
         Electrical2OMeditionFunctions.methods_descriptions = load_data.load_method_description()
         Electrical2OMeditionFunctions.cables = load_data.load_cables()
@@ -152,6 +153,8 @@ Partial Public Class mainform
             m.FromOpenMainFormForDemoCheck = True
             ' The project data read with the project is attached to the active window.
             _ActiveMain = m
+            ' Until the project's own data is read (it replaces this), the nodes read find an empty one, as in the imports.
+            ElectricalOMCommon.Functions._GlobalData.AddProjectData(New ProjectData(ElectricalOMCommon.Functions._GlobalData), m)
             Using s As Stream = EomZip.OpenEntryReadAhead(fileName, project_entry)
                 m.LoadProjectFromStream(s, symbols_file)
             End Using

@@ -15,15 +15,15 @@ Partial Public Class RootContainer
 #Region "varibales"
     <System.NonSerialized()> Public _self_selection As Boolean
     <System.NonSerialized()> Public _layers_dictionary As _
-        ExtendedDictionary(Of Primitives.CircuitOM, vdLayer)
+        New ExtendedDictionary(Of Primitives.CircuitOM, vdLayer)
     <System.NonSerialized()> Public _layers_items_dictionary As _
-        ExtendedDictionary(Of vdLayer, LayersItem)
+        New ExtendedDictionary(Of vdLayer, LayersItem)
     <System.NonSerialized()> Public _layers_labels_dictionary As _
-        ExtendedDictionary(Of vdLayer, String)
+        New ExtendedDictionary(Of vdLayer, String)
     <System.NonSerialized()> Public _layers_frames_dictionary As _
-        ExtendedDictionary(Of vdLayer, Frame)
+        New ExtendedDictionary(Of vdLayer, Frame)
     <System.NonSerialized()> Public _layers_backgrounds_dictionary As _
-    ExtendedDictionary(Of vdLayer, vdLayer)
+    New ExtendedDictionary(Of vdLayer, vdLayer)
     <System.NonSerialized()> Public _active_layer As vdLayer
 
     <System.NonSerialized()>

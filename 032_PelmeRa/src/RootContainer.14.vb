@@ -263,7 +263,8 @@ Partial Public Class RootContainer
                 new_item._set_label(first_layer.Label)
                 new_item.Tag = first_layer
                 _layers_items_dictionary(first_layer) = new_item
-                _layers_box.Items.Add(new_item)
+                ' The repair helper finishes a read project with no pages box.
+                If _layers_box IsNot Nothing Then _layers_box.Items.Add(new_item)
                 If LocalCustomAttributes IsNot Nothing Then
                     For Each ca In LocalCustomAttributes.Values
                         ' Custom attribute values keyed by the page id text are re-keyed by the

@@ -23,7 +23,7 @@ Partial Public Class RootContainer
 
         info.AddValue("SERIALIZE_VERSION", _current_version)
 
-        info.AddValue("_ProjectData", ElectricalOMCommon.Functions._ProjectData(_schematics_control._main))
+        info.AddValue("_ProjectData", If(_schematics_control Is Nothing, ElectricalOMCommon.Functions._ProjectData(), ElectricalOMCommon.Functions._ProjectData(_schematics_control._main)))
 
         info.AddValue("Atoms", Atoms)
         info.AddValue("px", pX)

@@ -122,7 +122,15 @@ Partial Public Class RootContainer
     <NonSerialized()> Private _no_layout_after As Boolean
     <NonSerialized()> Private _lock_no_layout_after As Object
 #End Region
-    <NonSerialized()> Public Shared _deserializing As Boolean
+    ' One flag with the tree nodes': while a project is read, their property setters record no undo steps.
+    Public Shared Property _deserializing As Boolean
+        Get
+            Return ElectricalOMCommon.Tree.TreeNode._deserializing
+        End Get
+        Set(value As Boolean)
+            ElectricalOMCommon.Tree.TreeNode._deserializing = value
+        End Set
+    End Property
     <NonSerialized()> Private _point As gPoint
     <NonSerialized()> Public _width As Double
     <NonSerialized()> Public _height As Double

@@ -83,6 +83,10 @@ Partial Public Class SchematicsControl
             Root.TreeView = tree
         End If
         ActiveDoc = Root._doc
+        ' Activating a page freezes the page that was active (RootContainer._make_active_layer).
+        ActiveDoc.EnableActiveLayerFrozen = True
+        ' The document starts with figure draw events frozen; the colouring (ActiveDoc_OnDrawFigure) needs them.
+        ActiveDoc.FreezeEntityDrawEvents.Push(False)
     End Sub
 
     ''' <summary>The host's property grid (the host names it pg).</summary>

@@ -33,7 +33,7 @@ Partial Public Class SchematicsControl
     ''' under a locked pen and sets cancel. The first matching branch wins, so the order of the
     ''' tests is the colouring precedence.
     ''' </summary>
-    Private Sub ActiveDoc_OnDrawFigure(ByVal sender As Object, ByVal render As vdRender, ByRef cancel As Boolean)
+    Private Sub ActiveDoc_OnDrawFigure(ByVal sender As Object, ByVal render As vdRender, ByRef cancel As Boolean) Handles ActiveDoc.OnDrawFigure
         If render.IsCreatingList Then Exit Sub
 
         If TypeOf (sender) Is MiviTro.Professional.vdFigures.vdInsert Then
@@ -403,7 +403,7 @@ Partial Public Class SchematicsControl
     ''' reported. Stores inside a group return without reporting and without touching
     ''' UnderUndoStrore.
     ''' </summary>
-    Private Sub ActiveDoc_OnUndoStoreValue(ByVal sender As Object, ByVal isRedo As Boolean, ByVal propObject As Object, ByVal propName As String, ByVal value As Object, ByRef Cancel As Boolean)
+    Private Sub ActiveDoc_OnUndoStoreValue(ByVal sender As Object, ByVal isRedo As Boolean, ByVal propObject As Object, ByVal propName As String, ByVal value As Object, ByRef Cancel As Boolean) Handles ActiveDoc.OnUndoStoreValue
         If DrawingMode Then
             If ActiveDoc.UndoHistory.IsInAction AndAlso ActiveDoc.UndoHistory.GroupCount <= 0 Then
                 ' propName is lowered so the filter is case-insensitive. Layer, view, snap,
@@ -464,13 +464,13 @@ Partial Public Class SchematicsControl
     ''' In drawing mode the undo and redo commands are refreshed after each store, including
     ''' stores that were cancelled.
     ''' </summary>
-    Private Sub ActiveDoc_OnAfterUndoStoreValue(ByVal sender As Object, ByVal isRedo As Boolean, ByVal propObject As Object, ByVal propName As String, ByVal value As Object)
+    Private Sub ActiveDoc_OnAfterUndoStoreValue(ByVal sender As Object, ByVal isRedo As Boolean, ByVal propObject As Object, ByVal propName As String, ByVal value As Object) Handles ActiveDoc.OnAfterUndoStoreValue
         If DrawingMode Then
             _DrawingCommands.refreshUndoRedo()
         End If
     End Sub
 
-    Private Sub ActiveDoc_ActionStart(ByVal sender As Object, ByVal actionName As String, ByRef cancel As Boolean)
+    Private Sub ActiveDoc_ActionStart(ByVal sender As Object, ByVal actionName As String, ByRef cancel As Boolean) Handles ActiveDoc.ActionStart
         If DrawingMode Then
             ' Auto save is disabled at every action start in drawing mode, and nothing in this
             ' handler turns it back on.

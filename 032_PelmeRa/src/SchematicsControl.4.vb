@@ -82,7 +82,7 @@ Partial Public Class SchematicsControl
         End If
         Return res
     End Function
-    Private Sub ActiveDoc_OnDraw(sender As Object, ByVal render As MiviTro.Render.vdRender, ByRef cancel As Boolean)
+    Private Sub ActiveDoc_OnDraw(sender As Object, ByVal render As MiviTro.Render.vdRender, ByRef cancel As Boolean) Handles ActiveDoc.OnDraw
 
         ' While a description or label is being moved, none of the overlays below are drawn.
         If _ptr_root._performing_move_description_action Or _ptr_root._performing_move_label_action Then Exit Sub
@@ -233,7 +233,7 @@ Partial Public Class SchematicsControl
     Function HasMultiSelections()
         Return Not _multi_selections Is Nothing AndAlso _multi_selections.Count > 0
     End Function
-    Private Sub ActiveDoc_OnActionJobLoopEx(sender As Object, ByVal action As Object, ByVal msg As MessageManager.MSG, ByRef cancel As Boolean)
+    Private Sub ActiveDoc_OnActionJobLoopEx(sender As Object, ByVal action As Object, ByVal msg As MessageManager.MSG, ByRef cancel As Boolean) Handles ActiveDoc.OnActionJobLoopEx
         If Not DrawingMode Then Exit Sub
         Dim ba As BaseAction = TryCast(action, BaseAction)
 
@@ -247,13 +247,13 @@ Partial Public Class SchematicsControl
         End If
 
     End Sub
-    Private Sub ActiveDoc_GenericError(ByVal sender As Object, ByVal Membername As String, ByVal errormessage As String)
+    Private Sub ActiveDoc_GenericError(ByVal sender As Object, ByVal Membername As String, ByVal errormessage As String) Handles ActiveDoc.GenericError
         Console.WriteLine("********" & sender.ToString & " Membername: " & _
                           Membername & "  errormessage:" & errormessage)
 
     End Sub
 
-    Private Sub ActiveDoc_OnAfterModifyObject(sender As Object, ByVal propertyname As String)
+    Private Sub ActiveDoc_OnAfterModifyObject(sender As Object, ByVal propertyname As String) Handles ActiveDoc.OnAfterModifyObject
 
 
         ' Modifications made while symbols are being initialised are ignored entirely.
@@ -314,7 +314,7 @@ Partial Public Class SchematicsControl
             Root._ActiveLayersEntities = Nothing
         End If
     End Sub
-    Private Sub ActiveDoc_OnBeforeModifyObject(sender As Object, ByVal propertyname As String, ByVal newvalue As Object, ByRef cancel As Boolean)
+    Private Sub ActiveDoc_OnBeforeModifyObject(sender As Object, ByVal propertyname As String, ByVal newvalue As Object, ByRef cancel As Boolean) Handles ActiveDoc.OnBeforeModifyObject
         ' During an undo or redo in the main window, view changes are cancelled outside print
         ' preview and drawing mode. The match is a case-insensitive substring, so any property
         ' name containing "view" is blocked.
@@ -327,7 +327,7 @@ Partial Public Class SchematicsControl
 
     End Sub
 
-    Private Sub ActiveDoc_OnFigureMouseOver(ByVal sender As Object, args As vdFigure.FigureMouseEventArgs)
+    Private Sub ActiveDoc_OnFigureMouseOver(ByVal sender As Object, args As vdFigure.FigureMouseEventArgs) Handles ActiveDoc.OnFigureMouseOver
         ' Hover handling is skipped while panning.
         If underPan Then Exit Sub
         If TypeOf args.Entity Is vdInsert Then

@@ -13,6 +13,7 @@ Public Class HelperTests
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "DeserializeHelp4.Tests", Guid.NewGuid().ToString("N"))
 
     Public Sub New()
+        ProgramData.Prepare()
         Directory.CreateDirectory(_dir)
     End Sub
 
@@ -82,15 +83,45 @@ Public Class HelperTests
 
     <Fact>
     Public Sub Project_IsCopiedAndARepairedCopyWritten()
+        ProgramData.PrepareFrames()
         Dim file = Path.Combine(_dir, "project.eom")
-        Using control As New PelmeRa.SchematicsControl
-            SaveProject(control._ptr_root, file)
-        End Using
+        Ui.Run(
+            Sub()
+                ' A supply feeding a board, as the project window builds it.
+                Dim root = New TestMain().Open()
+                Dim id = root.DisableRedraw()
+                Dim board As New db With {.Text = "DB-1", .isSwitchboard = True, .BusbarSectionDivLocal = True, ._ways_value = 0, .useCPD = False}
+                root._create_new_supply_from_scratch(3).Nodes.Add(board)
+                root.EnableRedraw(id, True)
+                Application.DoEvents()
+                SaveProject(root, file)
+            End Sub)
 
         Assert.Equal("success", Functions.Deserialize4(file, ""))
 
         Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(file & ".tmp"))
-        Assert.IsType(Of PelmeRa.RootContainer)(Read(file & "fix"))
+        ' The repaired copy opens in a project window, as main reads a project, with the board under the supply.
+        Ui.Run(Sub()
+                   Dim window As New TestMain()
+                   window.Show()
+                   window._schematics_control._ptr_root._begin_deserialization()
+                   Using stream = IO.File.OpenRead(file & "fix")
+                       window.OpenedRoot = CType(New BinaryFormatter().Deserialize(stream), PelmeRa.RootContainer)
+                   End Using
+                   window.OpenedRoot._doc = window._schematics_control.vdfBaseControl.ActiveDocument
+                   window.Open(True)
+                   Assert.Equal("DB-1", Assert.IsType(Of db)(Assert.Single(window.TreeView1.Nodes(0).Nodes.Cast(Of Object)())).Text)
+               End Sub)
+    End Sub
+
+    ' A project file that is not there is not copied: the helper prints "error" and writes nothing.
+    <Fact>
+    Public Sub MissingProject_IsAnErrorAndNothingIsWritten()
+        Dim file = Path.Combine(_dir, "missing.eom")
+
+        Assert.Equal("error", Functions.Deserialize4(file, ""))
+
+        Assert.Empty(Directory.GetFiles(_dir))
     End Sub
 
     ' A damaged file: the helper prints why instead of "success", writes no repaired copy and

@@ -361,6 +361,8 @@ Public Class TreeNode
         Me.ImageIndex = CInt(info.GetValue("image_index", GetType(Integer)))
         Me.SelectedImageIndex = CInt(info.GetValue("selected_image_index", GetType(Integer)))
         _status_load(info)
+        ' Mono's base constructor reads back none of the children its Serialize wrote; its Deserialize does.
+        If MyBase.Nodes.Count = 0 Then MyBase.Deserialize(info, context)
         ' Linked after the base constructor has restored the children.
         _nodes.Nodes = MyBase.Nodes
     End Sub

@@ -562,11 +562,11 @@ Namespace Layouts
             End Function
 
             ''' <summary>
-            ''' The Static local is created on the first call for each Left instance and reused
-            ''' after that.
+            ''' The opposite side is a Right, made for the call (a Static local would put an
+            ''' unserializable flag into this serializable orientation).
             ''' </summary>
             Public Overrides Function _anti_rel(groupbox As Box) As gPoint
-                Static _rightRelative As New Right
+                Dim _rightRelative As New Right
                 Return _rightRelative.RelativePoint(groupbox)
             End Function
 

@@ -55,11 +55,11 @@ Namespace Layouts
             End Function
 
             ''' <summary>
-            ''' One Left instance is created per Right object on first use and reused on later
-            ''' calls.
+            ''' The opposite side is a Left, made for the call (a Static local would put an
+            ''' unserializable flag into this serializable orientation).
             ''' </summary>
             Public Overrides Function _anti_rel(ByVal groupbox As Geometry.Box) As Geometry.gPoint
-                Static _leftRelative As New Left
+                Dim _leftRelative As New Left
                 Return _leftRelative.RelativePoint(groupbox)
             End Function
 
@@ -267,7 +267,7 @@ Namespace Layouts
             ''' 10 high gives (0, -10).
             ''' </summary>
             Public Overrides Function _anti_rel(ByVal groupbox As Geometry.Box) As Geometry.gPoint
-                Static _bottomRelative As New Bottom
+                Dim _bottomRelative As New Bottom
                 Return _bottomRelative.RelativePoint(groupbox)
             End Function
 
@@ -428,7 +428,7 @@ Namespace Layouts
             ''' Top's RelativePoint is the origin, so this always returns (0, 0).
             ''' </summary>
             Public Overrides Function _anti_rel(ByVal groupbox As Geometry.Box) As Geometry.gPoint
-                Static _topRelative As New Top
+                Dim _topRelative As New Top
                 Return _topRelative.RelativePoint(groupbox)
             End Function
 

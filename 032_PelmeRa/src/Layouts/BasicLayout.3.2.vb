@@ -314,7 +314,7 @@ Namespace Layouts
                     ' same id near the end.
                     Dim _uid As Guid = _root_container.DisableOverlapping()
 
-                    Dim _dee As Boolean = RootContainer._deserializing Or _root_container._schematics_control._print_preview
+                    Dim _dee As Boolean = RootContainer._deserializing OrElse _root_container._schematics_control._print_preview
 
                     Dim _disable_layouts As Boolean = False
 

@@ -14,7 +14,7 @@ Namespace Layouts
 	    ' State used across this class's files and declared in none of them.
 	    Private __bypass_repositioning As Boolean
 	    Private _compacted_mode As Boolean
-	    Protected Friend _conductor_padding As DictionaryImplementation(Of PaddingKey, gPoint)
+	    Protected Friend _conductor_padding As Dictionary(Of PaddingKey, gPoint)
 	    Private _drawing_conductors_manual_mode As Boolean
 	    Private _ff As _LayoutFinalCircuit
 	    Private _fi As _LayoutFinalCircuitAt

@@ -133,6 +133,10 @@ Namespace VDFTypes
             Properties = CType(info.GetValue("Properties", GetType(Dictionary(Of String, Object))), Dictionary(Of String, Object))
             _label_one = _read_label(info, "_label_one")
             _label_two = _read_label(info, "_label_two")
+            ' The page the shape stands on, by the number the schematic's serialization gave it.
+            For Each _entry As SerializationEntry In info
+                If _entry.Name = "_layer" AndAlso RootContainer._deserialized_layers IsNot Nothing Then MyBase.Layer = RootContainer._obtain_layer_from_id(CInt(_entry.Value))
+            Next
         End Sub
 
         Private Shared Function _read_label(info As SerializationInfo, key As String) As vdMText
@@ -173,6 +177,7 @@ Namespace VDFTypes
             info.AddValue("Properties", Properties)
             _write_label(info, "_label_one", _label_one)
             _write_label(info, "_label_two", _label_two)
+            If Layer IsNot Nothing AndAlso RootContainer._serialized_layers IsNot Nothing Then info.AddValue("_layer", RootContainer._obtain_id_from_layer(Layer))
         End Sub
 
         Public Overridable Overloads Function Clone() As BaseShape Implements GraphicOM.Clone

@@ -48,12 +48,12 @@ Namespace VDFTypes
 
         Public Function _serialize_gpoint(p As gPoint) As String
             If p Is Nothing Then Return ""
-            Return String.Join(";", {p.x, p.y, p.z}.Select(Function(v) v.ToString("R", CultureInfo.InvariantCulture)))
+            Return String.Join(",", {p.x, p.y, p.z}.Select(Function(v) v.ToString("R", CultureInfo.InvariantCulture)))
         End Function
 
         Public Function _deserialize_gpoint(s As String) As gPoint
             If String.IsNullOrEmpty(s) Then Return New gPoint()
-            Dim v = s.Split(";"c).Select(Function(x) Double.Parse(x, CultureInfo.InvariantCulture)).ToArray()
+            Dim v = s.Split(","c).Select(Function(x) Double.Parse(x, CultureInfo.InvariantCulture)).ToArray()
             Return New gPoint(v(0), v(1), v(2))
         End Function
 

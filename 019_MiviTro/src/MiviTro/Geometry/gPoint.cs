@@ -8,6 +8,7 @@ namespace MiviTro.Geometry
   [ComVisible(true)]
   [ComDefaultInterface(typeof(IgPoint))]
   [System.ComponentModel.TypeConverterAttribute(typeof(gPointTypeConverter))]
+  [Serializable]
   public class gPoint : Serialize.IVDSerialise, Serialize.IFromString, ICloneable, IgPoint, IDisposable, IComparer<gPoint>
   {
       public const string classname = "gPoint";

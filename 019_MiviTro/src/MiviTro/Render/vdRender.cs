@@ -22,12 +22,13 @@ namespace MiviTro.Render
     public abstract partial class vdRender : BaseObject, IvdRenderViewProperties
     {
         #region Enums and delegates
-        /// <summary>Result of a draw call; Break stops the drawing loop.</summary>
+        /// <summary>Result of a draw call; Break stops the drawing loop, UserCancel (an OnDrawFigure handler drew the figure itself) skips only that figure.</summary>
         public enum DrawStatus
         {
             Successed = 0,
             Failed = 1,
             Break = 2,
+            UserCancel = 3,
         }
         /// <summary>How the render shades the figures.</summary>
         public enum Mode
@@ -948,8 +949,12 @@ namespace MiviTro.Render
                 return mDefaultPen;
             }
         }
-        /// <summary>When set, every drawing uses this pen.</summary>
-        public vdGdiPenStyle LockPenStyle { get { return mLockPenStyle; } set { vdGdiPenStyle prev = PenStyle; mLockPenStyle = value; PenStyleChanged(prev); } }
+        /// <summary>When set, every drawing uses this pen; a render that wraps another locks the pen of the one that draws.</summary>
+        public vdGdiPenStyle LockPenStyle
+        {
+            get { vdRender a = ActiveRender; return (a != null && a != this) ? a.LockPenStyle : mLockPenStyle; }
+            set { vdRender a = ActiveRender; if (a != null && a != this) { a.LockPenStyle = value; return; } vdGdiPenStyle prev = PenStyle; mLockPenStyle = value; PenStyleChanged(prev); }
+        }
         public void PushPenstyle(vdGdiPenStyle pen)
         {
             PushPenstyle(pen, true);

@@ -1888,7 +1888,7 @@ namespace MiviTro.Professional.vdPrimaries
             vdRender.DrawStatus retval = render.PushDrawFigureList(this);
             if (hideInvisible) return vdRender.DrawStatus.Failed;
             if (!RaiseOnDraw(render))
-                return vdRender.DrawStatus.Break;
+                return vdRender.DrawStatus.UserCancel;
             return retval;
         }
 

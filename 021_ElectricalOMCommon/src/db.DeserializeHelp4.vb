@@ -1,0 +1,19 @@
+Imports System.Runtime.Serialization
+
+Partial Public Class db
+
+    ''' <summary>
+    ''' Serialization constructor, as element's: the base restores the tree node, then each stored
+    ''' entry goes to SerializeEntryDB, which hands the names it does not know to the element loader.
+    ''' </summary>
+    Public Sub New(info As SerializationInfo, context As StreamingContext)
+        MyBase.New(info, context)
+        If info.ObjectType.Name = "db" Then
+            Dim infoEnum As SerializationInfoEnumerator = info.GetEnumerator
+            While infoEnum.MoveNext
+                SerializeEntryDB(infoEnum.Current, info)
+            End While
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,50 @@
+Imports ElectricalOMCommon
+Imports MiviTro.Geometry
+Imports PelmeRa
+Imports Xunit
+
+Public Class ColouringTests
+    Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        ProgramData.PrepareCircuitType()
+    End Sub
+
+    ''' <summary>Red pixels of the given place on the page as the engine's own render draws it.</summary>
+    Private Shared Function RedPixels(root As RootContainer, place As Box) As Integer
+        Dim n = 0
+        Using bmp As New Bitmap(200, 400)
+            Using gr = Graphics.FromImage(bmp)
+                root._doc.Model.RenderToGraphics(gr, place, bmp.Width, bmp.Height)
+            End Using
+            For x = 0 To bmp.Width - 1
+                For y = 0 To bmp.Height - 1
+                    Dim c = bmp.GetPixel(x, y)
+                    If c.R > 150 AndAlso c.G < 80 AndAlso c.B < 80 Then n += 1
+                Next
+            Next
+        End Using
+        Return n
+    End Function
+
+    ''' <summary>Colouring by equipment tag draws a tagged circuit in its tag's colour; normal colouring does not.</summary>
+    <Fact>
+    Sub ColouringByEquipmentTagDrawsTheTagColour()
+        Ui.Run(
+            Sub()
+                Dim host As New TestMain
+                Dim root = host.Open()
+                Dim board As db = Nothing
+                SchematicJobTests.BuildNetwork(root, board, ProgramData.LightingKind)
+                Dim fc1 = CType(board.Nodes(0), element)
+                fc1.EqTag = "L1"
+                fc1.EqTagColor = Color.Red.ToArgb()
+                Dim place = SchematicJobTests.BoxOf(fc1)
+                Dim plain = RedPixels(root, place)
+                host._schematics_control.ColoringMethod = SchematicsControl.EnumColoringMethod.EquipmentTag
+                Dim tagged = RedPixels(root, place)
+                Assert.Equal(0, plain)
+                Assert.True(tagged > 20, "red pixels: " & tagged)
+            End Sub)
+    End Sub
+End Class

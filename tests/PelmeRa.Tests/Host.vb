@@ -1,0 +1,112 @@
+Imports ElectricalOMCommon
+Imports PelmeRa
+
+''' <summary>
+''' The project window as the schematic reaches it, late bound: its tree, save mark, supply factory
+''' and calculation calls, with the schematic control docked in it.
+''' </summary>
+Public Class TestMain
+    Inherits Form
+
+    Public ReadOnly _schematics_control As New SchematicsControl With {.Dock = DockStyle.Fill}
+    Public ReadOnly TreeView1 As New Tree.TreeView
+    Public ReadOnly Layers As New ToolStripComboBox
+    Public ReadOnly ToolStripComboBoxPaperSize As New ToolStripComboBox
+    Public ReadOnly ToolStripButtonShowFrame As New ToolStripButton With {.CheckOnClick = True}
+    Public ReadOnly ToolStripButtonRefreshCalcs As New ToolStripButton With {.CheckOnClick = True}
+    Public ReadOnly ToolStripButtonAutoLayoutMode As New ToolStripButton With {.CheckOnClick = True}
+    Public ReadOnly DBCalcLabelsToolStripMenuItem As New ToolStripMenuItem With {.CheckOnClick = True}
+    Public ReadOnly panGrid As New ToolStripButton With {.CheckOnClick = True}
+    Public ReadOnly Options As New TestOptions
+    Public OpenedRoot As RootContainer
+    Public FromOpen As Boolean
+    Public mainUnderUndoRedo As Boolean
+    Public underComboBoxPaperSize As Boolean
+    Public underUpdateCalcs As Boolean
+    Public AutoLayoutModeBypass As Boolean
+    Public Saved As Integer
+    Public Calculated As Integer
+
+    Sub New()
+        Size = New Size(900, 700)
+        ToolStripComboBoxPaperSize.Items.AddRange(New Object() {"A4 Portrait", "A4 Landscape", "A3 Portrait", "A3 Landscape", "A2 Portrait", "A2 Landscape", "A1 Portrait", "A1 Landscape", "A0 Portrait", "A0 Landscape", "Custom"})
+        Controls.Add(_schematics_control)
+        Functions._GlobalData = New GlobalData(New TestMainForm With {.ActiveMain = Me})
+        Functions._GlobalData.ProjectsData.Add(Me, New ProjectData(Functions._GlobalData))
+    End Sub
+
+    Public ReadOnly Property ProjectData As ProjectData
+        Get
+            Return Functions._GlobalData.ProjectsData.Item(Me)
+        End Get
+    End Property
+
+    Public Sub is_save()
+        Saved += 1
+    End Sub
+    Public Sub isSave()
+        Saved += 1
+    End Sub
+    Public Sub updatecalcs(Optional a As Object = Nothing)
+        Calculated += 1
+    End Sub
+    Public Sub RecalculateAllSupplies()
+        Calculated += 1
+    End Sub
+    Public Function getOrientationKindFromOption() As Integer
+        Return 0
+    End Function
+    Public Function CreateSupplyNode(type As Integer, Optional dc As Boolean = False) As supply
+        Dim s As New supply With {.Text = "Supply", .type = type}
+        Return s
+    End Function
+
+    ''' <summary>Shows the window and joins the schematic to it, as the project window does when it opens.</summary>
+    Public Function Open(Optional fromFile As Boolean = False) As RootContainer
+        Show()
+        _schematics_control.InitializeSchema(Me, Layers, TreeView1, New PropertyGrid, Nothing, fromFile, "")
+        AddPlainSymbol(_schematics_control.ActiveDoc)
+        AddPlainSymbol(Functions._ActiveDoc())
+        Application.DoEvents()
+        Return _schematics_control._ptr_root
+    End Function
+
+    ''' <summary>
+    ''' The program ships a symbol library the schematic's figures insert by name; none is here, so the
+    ''' tests give the document plain blocks (a 4 x 8 frame) under the default symbol names and the
+    ''' "General" name the figures fall back to.
+    ''' </summary>
+    Public Shared Sub AddPlainSymbol(doc As MiviTro.Professional.vdObjects.vdDocument)
+        Dim names As New List(Of String) From {"General"}
+        names.AddRange([Enum].GetNames(GetType(DefaultSymbols.DefaulSymbolType)))
+        For Each v As Integer In [Enum].GetValues(GetType(DefaultSymbols.DefaultSymbolsEnum))
+            names.Add(v.ToString())
+        Next
+        For Each n In names
+            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
+            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
+            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
+            doc.Blocks.AddItem(b)
+            b.Update()
+        Next
+    End Sub
+End Class
+
+''' <summary>The program's main window as the schematic reaches it: the active project window.</summary>
+Public Class TestMainForm
+    Public ActiveMain As TestMain
+End Class
+
+''' <summary>The project window's options page as the schematic reads it: the page frame chosen for new pages.</summary>
+Public Class TestOptions
+    Public DefaultFrameName As String = ""
+End Class
+
+Partial Public Class TestMain
+    ''' <summary>The project window's tree view under the name its designer gives it.</summary>
+    Public ReadOnly Property _TreeView1 As Tree.TreeView
+        Get
+            Return TreeView1
+        End Get
+    End Property
+End Class

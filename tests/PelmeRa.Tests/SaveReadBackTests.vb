@@ -1,0 +1,72 @@
+Imports ElectricalOMCommon
+Imports MiviTro.Professional.vdPrimaries
+Imports PelmeRa
+Imports Xunit
+
+Public Class SaveReadBackTests
+    Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+    End Sub
+
+    Private Shared Function Figure(node As Tree.TreeNode) As vdFigure
+        Return CType(CType(node.ExtendedTag, Primitives.CircuitOM).Internal, vdFigure)
+    End Function
+
+    ''' <summary>The schematic's RootContainer is written as the project file holds it and read back into a new window with the same network.</summary>
+    <Fact>
+    Sub SavedSchematicReadsBackWithTheSameNetwork()
+        Ui.Run(
+            Sub()
+                Dim host As New TestMain
+                Dim root = host.Open()
+                Dim board As db = Nothing
+                SchematicJobTests.BuildNetwork(root, board)
+                Dim places = board.Nodes.Cast(Of element)().Select(Function(n) Figure(n).BoundingBox).ToList()
+
+                ' As the project window's SaveProjectToStream writes it.
+                Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                Dim data As New IO.MemoryStream
+                root._begin_serialization()
+                Try
+                    bf.Serialize(data, root)
+                Finally
+                    root._finish_serialization()
+                End Try
+                data.Position = 0
+
+                ' As LoadProjectFromStream reads it into a new project window, which then joins it.
+                Dim opened As New TestMain
+                opened.Show()
+                Dim doc = opened._schematics_control.vdfBaseControl.ActiveDocument
+                TestMain.AddPlainSymbol(doc)
+                ' The symbol library's stand-in for a symbol the drawing no longer finds (the tests' boards use plain ones).
+                Dim missing = CType(doc.Blocks.FindName("General").Clone(doc), vdBlock)
+                missing.Name = "General_missing"
+                doc.Blocks.AddItem(missing)
+                opened._schematics_control._ptr_root._begin_deserialization()
+                opened.OpenedRoot = CType(bf.Deserialize(data), RootContainer)
+                opened.OpenedRoot._doc = doc
+                Dim back = opened.Open(True)
+                Assert.Null(opened.OpenedRoot)
+
+                ' The tree holds supply -> board -> FC1..FC3, and each one's figure stands on the read-back page.
+                Dim sup = Assert.IsType(Of supply)(opened.TreeView1.Nodes(0))
+                Assert.Equal(1, sup.Nodes.Count)
+                Dim board2 = Assert.IsType(Of db)(sup.Nodes(0))
+                Assert.Equal({"FC1", "FC2", "FC3"}, board2.Nodes.Cast(Of element)().Select(Function(n) n.Text).ToArray())
+                Dim figures = back._doc.Model.Entities.Cast(Of vdFigure)().ToList()
+                Dim page = Figure(sup).Layer
+                Assert.NotEqual("0", page.Name)
+                For Each n As Tree.TreeNode In New Tree.TreeNode() {sup, board2}.Concat(board2.Nodes.Cast(Of Tree.TreeNode)())
+                    Assert.Contains(Figure(n), figures)
+                    Assert.Same(page, Figure(n).Layer)
+                Next
+                ' The final circuits stand where they stood.
+                For i = 0 To 2
+                    Dim b = Figure(board2.Nodes(i)).BoundingBox
+                    Assert.True(b.Min.AreEqual(places(i).Min) AndAlso b.Max.AreEqual(places(i).Max), "FC" & (i + 1) & " at " & b.Min.ToString() & " / " & b.Max.ToString())
+                Next
+            End Sub)
+    End Sub
+End Class
