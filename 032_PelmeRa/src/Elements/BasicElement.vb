@@ -189,7 +189,7 @@ Namespace Elements
     ''' </summary>
     Sub New(ByVal cp As BasicElement(Of TypeGraphic))
         MyBase.New(cp)
-        Graphic = cp.Graphic._clone
+        Graphic = cp.Graphic.Clone()
         visibility = cp.visibility
     End Sub
 
