@@ -7,16 +7,15 @@ Imports System.Threading
 ''' <summary>
 ''' Reads and writes project archives in ZIP format.
 '''
-''' Archives are written by EomZip.Writer, which compresses entries on several cores and stores the
-''' compressed blocks in order on a separate thread. Reading, checking and extracting use ZipArchive,
+''' Archives are written by EomZip.Writer, which compresses entries on a separate thread while the
+''' caller writes them. Reading, checking and extracting use ZipArchive,
 ''' so the archives can also be opened by other archive programs.
 ''' </summary>
 ''' <remarks></remarks>
 Public NotInheritable Class EomZip
 
     ''' <summary>
-    ''' A low Deflate level, trading compression ratio for speed. Every packed block is also
-    ''' compressed on its own, without references into earlier blocks.
+    ''' A low Deflate level, trading compression ratio for speed.
     ''' </summary>
     Private Const DeflateLevel As CompressionLevel = CompressionLevel.Fastest
     Private Const BufferSize As Integer = 1048576
@@ -450,8 +449,8 @@ Public NotInheritable Class EomZip
 #Region "Sink"
 
     ''' <summary>
-    ''' Stream that collects written data in blocks, compresses the blocks to raw Deflate on several cores,
-    ''' and writes the results to the target in order on a separate thread.
+    ''' Stream that collects written data in blocks, and compresses them in order into one raw Deflate
+    ''' stream written to the target on a separate thread.
     ''' </summary>
     Private NotInheritable Class DeflatingSink
         Inherits Stream
@@ -475,23 +474,15 @@ Public NotInheritable Class EomZip
         ' Timings reported by Stats.
         Private ReadOnly _writerWait As New Stopwatch()
         Private ReadOnly _workerBusy As New Stopwatch()
-        Private _packTicks As Long
 
         Private Structure Item
             Public Block() As Byte
             Public Fill As Integer
-            Public Packed As Task(Of Byte())
         End Structure
-
-        ''' <summary>
-        ''' Written once after all packed blocks to end the joined Deflate stream, since no packed
-        ''' block carries an end of its own.
-        ''' </summary>
-        Private Shared ReadOnly FinalBlock() As Byte = {&H3, &H0}
 
         Public ReadOnly Property Stats As String
             Get
-                Return "writer waited " & _writerWait.ElapsedMilliseconds & " ms, ordered write + CRC " & _workerBusy.ElapsedMilliseconds & " ms, deflate on all cores " & Interlocked.Read(_packTicks) \ 10000 & " ms, blocks " & _allocated
+                Return "writer waited " & _writerWait.ElapsedMilliseconds & " ms, ordered deflate + CRC " & _workerBusy.ElapsedMilliseconds & " ms, blocks " & _allocated
             End Get
         End Property
 
@@ -503,30 +494,7 @@ Public NotInheritable Class EomZip
         End Sub
 
         ''' <summary>
-        ''' Compresses one block to raw Deflate.
-        ''' </summary>
-        Private Function Pack(ByVal block() As Byte, ByVal fill As Integer) As Byte()
-            Dim t0 As Long = Stopwatch.GetTimestamp()
-            Dim o() As Byte
-            Using ms As New MemoryStream((fill \ 2) + 1024)
-                Using ds As New DeflateStream(ms, EomZip.DeflateLevel, True)
-                    ds.Write(block, 0, fill)
-                    ds.Flush()
-                    ' The output is taken after Flush and before the DeflateStream is disposed. It
-                    ' therefore ends on a flush and leaves out the end-of-stream block that
-                    ' disposing would add, so that packed blocks can be joined into one Deflate
-                    ' stream.
-                    o = ms.ToArray()
-                End Using
-            End Using
-            ' Converts timestamp ticks to 100 ns units, which Stats divides by 10000 for
-            ' milliseconds. Interlocked is used because Pack runs on several threads at once.
-            Interlocked.Add(_packTicks, CLng((Stopwatch.GetTimestamp() - t0) * (10000000.0 / Stopwatch.Frequency)))
-            Return o
-        End Function
-
-        ''' <summary>
-        ''' Writes the compressed blocks to the target in order, and updates the CRC.
+        ''' Compresses the blocks to the target in order, and updates the CRC.
         ''' </summary>
         Private Sub Work()
             Try
@@ -536,7 +504,6 @@ Public NotInheritable Class EomZip
                 Using deflater As New DeflateStream(_target, EomZip.DeflateLevel, True)
                 For Each it As Item In _queue.GetConsumingEnumerable()
                     Try
-                        Dim result() As Byte = it.Packed.Result
                         ' After an error the remaining items are still taken but not written. This
                         ' keeps the writer from blocking on a full queue and returns their blocks.
                         If _error Is Nothing Then
@@ -547,13 +514,10 @@ Public NotInheritable Class EomZip
                         End If
                     Catch ex As Exception
                         _workerBusy.Stop()
-                        ' Result wraps task failures in AggregateException, so the inner exception
-                        ' is kept.
-                        If _error Is Nothing Then _error = If(TypeOf ex Is AggregateException AndAlso ex.InnerException IsNot Nothing, ex.InnerException, ex)
+                        If _error Is Nothing Then _error = ex
                     End Try
-                    ' The block goes back to the free list only after its Pack task has finished,
-                    ' because Result waits even when the task faults. The writer therefore never
-                    ' refills a block that is still being compressed.
+                    ' The block goes back to the free list only after it was compressed, so the
+                    ' writer never refills a block that is still being read.
                     _free.Add(it.Block)
                 Next
                 End Using
@@ -567,18 +531,18 @@ Public NotInheritable Class EomZip
             If e IsNot Nothing Then Throw New IOException("Writing the archive failed: " & e.Message, e)
         End Sub
 
-        ' Send the current block for packing, and take an empty block.
+        ' Send the current block for compressing, and take an empty block.
         ' If all blocks are in use, wait for one to be returned.
         Private Sub PushBlock()
             ' An empty block is never queued. An entry with no data then consists only of
-            ' FinalBlock.
+            ' the Deflate stream's end.
             If _fill = 0 Then Return
             _writerWait.Start()
             Dim block() As Byte = _block
             Dim fill As Integer = _fill
             ' Copies of the block and fill are captured, because _block and _fill change right
             ' after this. Add waits while 64 items are queued.
-            _queue.Add(New Item With {.Block = block, .Fill = fill, .Packed = Task.FromResult(Of Byte())(Nothing)})
+            _queue.Add(New Item With {.Block = block, .Fill = fill})
             If Not _free.TryTake(_block) Then
                 ' At most MaxQueued + 2 blocks exist: 64 queued, one taken by the worker and not
                 ' yet returned, and one being filled. That is 66 blocks of 1 MiB.
@@ -632,7 +596,7 @@ Public NotInheritable Class EomZip
         Public Sub Abort()
             If _done Then Return
             _done = True
-            ' Setting _error makes the worker skip the remaining blocks and FinalBlock. The partly
+            ' Setting _error makes the worker skip the remaining blocks. The partly
             ' filled block is not pushed.
             If _error Is Nothing Then _error = New OperationCanceledException()
             _queue.CompleteAdding()

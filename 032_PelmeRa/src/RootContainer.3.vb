@@ -50,12 +50,6 @@ Partial Public Class RootContainer
     Private ReadOnly _pasted_section_places As New List(Of PastedSectionPlace)
 
     Public Sub New(info As SerializationInfo, context As StreamingContext)
-        ' The pages' dictionaries are not in the file: made empty as New() makes them, filled when the root is finished.
-        _layers_dictionary = New ExtendedDictionary(Of Primitives.CircuitOM, vdLayer)()
-        _layers_items_dictionary = New ExtendedDictionary(Of vdLayer, LayersItem)()
-        _layers_labels_dictionary = New ExtendedDictionary(Of vdLayer, String)()
-        _layers_frames_dictionary = New ExtendedDictionary(Of vdLayer, Frame)()
-        _layers_backgrounds_dictionary = New ExtendedDictionary(Of vdLayer, vdLayer)()
         ElectricalOMCommon.GlobalData.CurrentVersionDuringOpening = _current_version
         _new_frames_scale_title_block = False
         Dim groupsCoord() As OrderedSet(Of ComparableBaseOM)
