@@ -115,24 +115,4 @@ Friend Module Registered
         Return CType(project.TreeView1.Nodes(0), supply)
     End Function
 
-    ''' <summary>
-    ''' The program ships a symbol library the schematic's figures insert by name; none is here, so the
-    ''' tests give the project's drawings plain blocks under the default symbol names and the
-    ''' "General" name the figures fall back to.
-    ''' </summary>
-    Sub AddPlainSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
-        Dim names As New List(Of String) From {"General"}
-        names.AddRange([Enum].GetNames(GetType(DefaultSymbols.DefaulSymbolType)))
-        For Each v As Integer In [Enum].GetValues(GetType(DefaultSymbols.DefaultSymbolsEnum))
-            names.Add(v.ToString())
-        Next
-        For Each n In names
-            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
-            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
-            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-            doc.Blocks.AddItem(b)
-            b.Update()
-        Next
-    End Sub
-
 End Module

@@ -65,31 +65,12 @@ Public Class TestMain
     Public Function Open(Optional fromFile As Boolean = False) As RootContainer
         Show()
         _schematics_control.InitializeSchema(Me, Layers, TreeView1, New PropertyGrid, Nothing, fromFile, "")
-        AddPlainSymbol(_schematics_control.ActiveDoc)
-        AddPlainSymbol(Functions._ActiveDoc())
+        AddPlainSymbols(_schematics_control.ActiveDoc)
+        AddPlainSymbols(Functions._ActiveDoc())
         Application.DoEvents()
         Return _schematics_control._ptr_root
     End Function
 
-    ''' <summary>
-    ''' The program ships a symbol library the schematic's figures insert by name; none is here, so the
-    ''' tests give the document plain blocks (a 4 x 8 frame) under the default symbol names and the
-    ''' "General" name the figures fall back to.
-    ''' </summary>
-    Public Shared Sub AddPlainSymbol(doc As MiviTro.Professional.vdObjects.vdDocument)
-        Dim names As New List(Of String) From {"General"}
-        names.AddRange([Enum].GetNames(GetType(DefaultSymbols.DefaulSymbolType)))
-        For Each v As Integer In [Enum].GetValues(GetType(DefaultSymbols.DefaultSymbolsEnum))
-            names.Add(v.ToString())
-        Next
-        For Each n In names
-            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
-            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
-            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-            doc.Blocks.AddItem(b)
-            b.Update()
-        Next
-    End Sub
 End Class
 
 ''' <summary>The program's main window as the schematic reaches it: the active project window.</summary>

@@ -39,7 +39,7 @@ Public Class SaveReadBackTests
                 Dim opened As New TestMain
                 opened.Show()
                 Dim doc = opened._schematics_control.vdfBaseControl.ActiveDocument
-                TestMain.AddPlainSymbol(doc)
+                AddPlainSymbols(doc)
                 ' The symbol library's stand-in for a symbol the drawing no longer finds (the tests' boards use plain ones).
                 Dim missing = CType(doc.Blocks.FindName("General").Clone(doc), vdBlock)
                 missing.Name = "General_missing"
