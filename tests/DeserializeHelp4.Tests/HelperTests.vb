@@ -84,23 +84,34 @@ Public Class HelperTests
     <Fact>
     Public Sub Project_IsCopiedAndARepairedCopyWritten()
         ProgramData.PrepareFrames()
+        ProgramData.PrepareCircuitType()
+        ' The symbol library the installer ships (plain blocks here): the helper's drawing takes its
+        ' blocks, each with a filled rectangle beneath, and it is the symbol document handed to the helper.
+        If Not IO.File.Exists(Library._symbols_library) Then
+            Dim c As New MiviTro.Professional.Components.vdDocumentComponent()
+            ProgramData.AddPlainSymbols(c.Document)
+            c.Document.SaveAs(Library._symbols_library)
+        End If
         Dim file = Path.Combine(_dir, "project.eom")
         Ui.Run(
             Sub()
-                ' A supply feeding a board, as the project window builds it.
+                ' A supply feeding a board with three final circuits, as the project window builds it.
                 Dim root = New TestMain().Open()
                 Dim id = root.DisableRedraw()
                 Dim board As New db With {.Text = "DB-1", .isSwitchboard = True, .BusbarSectionDivLocal = True, ._ways_value = 0, .useCPD = False}
                 root._create_new_supply_from_scratch(3).Nodes.Add(board)
+                For i = 1 To 3
+                    board.Nodes.Add(New element With {.Text = "FC" & i, .useCPD = False, .kind = ProgramData.LightingKind})
+                Next
                 root.EnableRedraw(id, True)
                 Application.DoEvents()
                 SaveProject(root, file)
             End Sub)
 
-        Assert.Equal("success", Functions.Deserialize4(file, ""))
+        Assert.Equal("success", Functions.Deserialize4(file, Library._symbols_library))
 
         Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(file & ".tmp"))
-        ' The repaired copy opens in a project window, as main reads a project, with the board under the supply.
+        ' The repaired copy opens in a project window, as main reads a project, with the board and its circuits under the supply.
         Ui.Run(Sub()
                    Dim window As New TestMain()
                    window.Show()
@@ -110,7 +121,9 @@ Public Class HelperTests
                    End Using
                    window.OpenedRoot._doc = window._schematics_control.vdfBaseControl.ActiveDocument
                    window.Open(True)
-                   Assert.Equal("DB-1", Assert.IsType(Of db)(Assert.Single(window.TreeView1.Nodes(0).Nodes.Cast(Of Object)())).Text)
+                   Dim board = Assert.IsType(Of db)(Assert.Single(window.TreeView1.Nodes(0).Nodes.Cast(Of Object)()))
+                   Assert.Equal("DB-1", board.Text)
+                   Assert.Equal({"FC1", "FC2", "FC3"}, board.Nodes.Cast(Of element)().Select(Function(n) n.Text).ToArray())
                End Sub)
     End Sub
 

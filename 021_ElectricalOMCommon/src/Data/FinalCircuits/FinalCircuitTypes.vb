@@ -101,7 +101,7 @@ Public Class FinalCircuitTypes
         ' When the user's file is missing, it is seeded from the copy shipped beside the
         ' executable. File.Copy never overwrites, so an existing user copy wins.
         If Not File.Exists(SourceFile) Then
-            installpath = My.Application.Info.DirectoryPath & "\"
+            installpath = My.Application.Info.DirectoryPath & Path.DirectorySeparatorChar
             If File.Exists(installpath & GlobalData.FileFinalCircuitTypes_filname) Then
                 File.Copy(installpath & GlobalData.FileFinalCircuitTypes_filname, SourceFile)
             End If

@@ -252,7 +252,7 @@ namespace MiviTro.Professional.vdObjects
         }
 
 
-        private void serializer_OnDublicateHandle(object sender, object previusSavingObject, object SavingObject, ulong id, ModifyHandlereason reason, ref bool handleValueFixed)
+        internal void serializer_OnDublicateHandle(object sender, object previusSavingObject, object SavingObject, ulong id, ModifyHandlereason reason, ref bool handleValueFixed)
         {
             vdObject obj = SavingObject as vdObject;
             // A duplicate found while saving always gets a freshly created handle. The old id is

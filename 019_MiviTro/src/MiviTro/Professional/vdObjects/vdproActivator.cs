@@ -750,6 +750,8 @@ namespace MiviTro.Professional.vdObjects
             MemorySerializer serializer = new MemorySerializer(0);
             if (mDocument.FileProperties.UseGuidHandleTable)
                 serializer.HandleTableGuid = mDocument.HandleTableGuid;
+            // An object read back by ReadObject holds copies of the document's layer and line type under their handles; as when the document is saved, a duplicate gets a fresh handle.
+            serializer.OnModifyHandle += mDocument.serializer_OnDublicateHandle;
             serializer.WriteBegin();
             serializer.Serialize(obj);
             serializer.WriteEnd();
