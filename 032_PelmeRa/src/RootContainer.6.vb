@@ -229,6 +229,8 @@ Partial Public Class RootContainer
             _tree_view._RaiseMakeActiveSupply(_active_supply)
             _active_supply.EnsureVisible
         End If
+        ' The page that was active when the project was saved is shown again.
+        _reset_active_layer()
         End If
         ' Fix undetected old problems
         _reset_ways_visibility_for_old_projects()

@@ -13,6 +13,13 @@ Public Class SaveReadBackTests
         Return CType(CType(node.ExtendedTag, Primitives.CircuitOM).Internal, vdFigure)
     End Function
 
+    ''' <summary>The program's symbol library holds the board symbol the layout names; the plain library here stands it in.</summary>
+    Private Shared Sub AddBoardSymbol(doc As MiviTro.Professional.vdObjects.vdDocument)
+        Dim b = CType(doc.Blocks.FindName("General").Clone(doc), vdBlock)
+        b.Name = "distribution_board_h15_"
+        doc.Blocks.AddItem(b)
+    End Sub
+
     ''' <summary>The schematic's RootContainer is written as the project file holds it and read back into a new window with the same network.</summary>
     <Fact>
     Sub SavedSchematicReadsBackWithTheSameNetwork()
@@ -21,8 +28,10 @@ Public Class SaveReadBackTests
                 Dim host As New TestMain
                 Dim root = host.Open()
                 Dim board As db = Nothing
+                AddBoardSymbol(root._doc)
                 SchematicJobTests.BuildNetwork(root, board)
-                Dim places = board.Nodes.Cast(Of element)().Select(Function(n) Figure(n).BoundingBox).ToList()
+                Dim places = New Tree.TreeNode() {board}.Concat(board.Nodes.Cast(Of Tree.TreeNode)()).Select(Function(n) Figure(n).BoundingBox).ToList()
+                Dim entities = root._doc.Model.Entities.Count
 
                 ' As the project window's SaveProjectToStream writes it.
                 Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
@@ -40,7 +49,8 @@ Public Class SaveReadBackTests
                 opened.Show()
                 Dim doc = opened._schematics_control.vdfBaseControl.ActiveDocument
                 AddPlainSymbols(doc)
-                ' The symbol library's stand-in for a symbol the drawing no longer finds (the tests' boards use plain ones).
+                AddBoardSymbol(doc)
+                ' The symbol library's stand-in for a symbol the drawing no longer finds (the tests' devices use plain ones).
                 Dim missing = CType(doc.Blocks.FindName("General").Clone(doc), vdBlock)
                 missing.Name = "General_missing"
                 doc.Blocks.AddItem(missing)
@@ -58,14 +68,19 @@ Public Class SaveReadBackTests
                 Dim figures = back._doc.Model.Entities.Cast(Of vdFigure)().ToList()
                 Dim page = Figure(sup).Layer
                 Assert.NotEqual("0", page.Name)
+                ' The saved page is the active one again, and no figure (such as an undrawn conductor) was added.
+                Assert.Same(page, back._doc.ActiveLayer)
+                Assert.Equal(entities, figures.Count)
                 For Each n As Tree.TreeNode In New Tree.TreeNode() {sup, board2}.Concat(board2.Nodes.Cast(Of Tree.TreeNode)())
                     Assert.Contains(Figure(n), figures)
                     Assert.Same(page, Figure(n).Layer)
                 Next
-                ' The final circuits stand where they stood.
-                For i = 0 To 2
-                    Dim b = Figure(board2.Nodes(i)).BoundingBox
-                    Assert.True(b.Min.AreEqual(places(i).Min) AndAlso b.Max.AreEqual(places(i).Max), "FC" & (i + 1) & " at " & b.Min.ToString() & " / " & b.Max.ToString())
+                ' The board and the final circuits stand where they stood, with the same outlines.
+                Dim i = 0
+                For Each n In New Tree.TreeNode() {board2}.Concat(board2.Nodes.Cast(Of Tree.TreeNode)())
+                    Dim b = Figure(n).BoundingBox
+                    Assert.True(b.Min.AreEqual(places(i).Min) AndAlso b.Max.AreEqual(places(i).Max), n.Text & " at " & b.Min.ToString() & " / " & b.Max.ToString())
+                    i += 1
                 Next
             End Sub)
     End Sub

@@ -49,10 +49,9 @@ Namespace Groups
 
         Public Overridable Sub _check_undo() Implements Primitives.ComparableBaseOM._check_undo
             ' Nothing is stored without an active tree view, and a figure copy is skipped once
-            ' the history already has replacements.
-            If _undo_active AndAlso _begin_undo() AndAlso Not _undo_history._has_replacements Then
-                ' Returns Nothing when a copy is already in progress, so only the call that
-                ' took the lock releases it; nested calls leave the flag set.
+            ' the history already has replacements or while this group is being copied for it
+            ' (the copied figures report to the same group).
+            If _undo_active AndAlso Not _copying_for_undo AndAlso _begin_undo() AndAlso Not _undo_history._has_replacements Then
                 Dim _guid = _enable_copying_for_undo()
                 _store_figure_for_undo()
                 If Not _guid Is Nothing Then

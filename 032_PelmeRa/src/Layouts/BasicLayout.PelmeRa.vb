@@ -7,6 +7,7 @@ Namespace Layouts
             If f Is Nothing Then Return
             _disconnect_handlers()
             AddHandler f.NodeAdded, AddressOf _AddNode
+            AddHandler f.NodeInserted, AddressOf _NodeInserted
             AddHandler f.NodeRemoved, AddressOf _NodeRemoved
             AddHandler f.NodeRemovedNoDisposal, AddressOf _NodeRemovedNoDisposal
             AddHandler f.NodeRemovedAt, AddressOf _NodeRemovedAt
@@ -16,9 +17,16 @@ Namespace Layouts
             Dim f = TryCast(Source, Primitives.FeederOM)
             If f Is Nothing Then Return
             RemoveHandler f.NodeAdded, AddressOf _AddNode
+            RemoveHandler f.NodeInserted, AddressOf _NodeInserted
             RemoveHandler f.NodeRemoved, AddressOf _NodeRemoved
             RemoveHandler f.NodeRemovedNoDisposal, AddressOf _NodeRemovedNoDisposal
             RemoveHandler f.NodeRemovedAt, AddressOf _NodeRemovedAt
+        End Sub
+
+        ''' <summary>A board or circuit inserted among the source's nodes (on a spare way) is added as one
+        ''' added at the end is: the layout takes its way from the node's place.</summary>
+        Protected Sub _NodeInserted(idx As Integer, node As ElectricalOMCommon.Tree.TreeNode)
+            _AddNode(node)
         End Sub
 
         Protected Shared Sub _join_node_with_circuit(_circuit As Primitives.CircuitOM, node As ElectricalOMCommon.Tree.TreeNode)

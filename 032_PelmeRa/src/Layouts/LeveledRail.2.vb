@@ -1185,7 +1185,7 @@ Namespace Layouts
         ''' </summary>
         Public Sub _store_former_graphics()
             _former_modules_per_level = _source.Internal._number_of_ways
-            _former_uppermost_graphic = _source.Internal._clone
+            _former_uppermost_graphic = _source.Internal.Clone()
             _former_graphics_lower_levels = New List(Of VDFTypes.LowerLeveledFeeder)
             For Each _figure As VDFTypes.LowerLeveledFeeder In _lower_levels
                 _former_graphics_lower_levels.Add(DirectCast(_figure.Clone, VDFTypes.LowerLeveledFeeder))

@@ -94,13 +94,13 @@ Partial Public Class CustomFeeder
         If _alternate_label_rectangle Is Nothing Then _instantiate_alternate_label()
     End Sub
 
-    Public Sub _deserialized_callback_external_devices()
+    Public Sub _deserialized_callback_external_devices(o As LinearArrangement)
         _hook_external_devices()
         ' Unsubscribes itself, so the hook runs at most once per instance.
         RemoveHandler _external_devices.Deserialized, AddressOf _deserialized_callback_external_devices
     End Sub
 
-    Public Sub _deserialized_callback_devices()
+    Public Sub _deserialized_callback_devices(o As LinearArrangement)
         _hook_devices()
         RemoveHandler _devices.Deserialized, AddressOf _deserialized_callback_devices
     End Sub

@@ -31,12 +31,12 @@ Partial Public Class FeederPair
     ''' One-shot callback: hooks the side-two external devices, then removes this handler from
     ''' _external_devices.Deserialized.
     ''' </summary>
-    Public Sub _deserialized_callback_external_devices_b()
+    Public Sub _deserialized_callback_external_devices_b(o As LinearArrangement)
         _hook_external_devices_b()
         RemoveHandler _external_devices.Deserialized, AddressOf _deserialized_callback_external_devices_b
     End Sub
 
-    Public Sub _deserialized_callback_devices_b()
+    Public Sub _deserialized_callback_devices_b(o As LinearArrangement)
         _hook_devices_b()
         RemoveHandler _devices.Deserialized, AddressOf _deserialized_callback_devices_b
     End Sub

@@ -186,7 +186,8 @@ Partial Public Class FeederPair
     ''' may be moved to baseFeeder.
     ''' </summary>
     ''' <remarks></remarks>
-    Protected Overridable Sub _Device_Clicked_b(ByVal _click As PelmeRa.Primitives.Click, ByVal grip_selection() As Object, ByVal _device As Device)
+    Protected Overridable Sub _Device_Clicked_b(ByVal _click As PelmeRa.Primitives.Click, ByVal grip_selection() As Object, ByVal _shape As BaseShape)
+        Dim _device As Device = _shape
 
         Dim p(3) As Object
         ' Side-two modules are numbered after side one. With number_ways 12, a device on module 3
@@ -218,7 +219,7 @@ Partial Public Class FeederPair
 
     End Sub
 
-    Protected Sub _Device_Hovered_b(ByVal grip_selection() As Object, ByVal _device As Device)
+    Protected Sub _Device_Hovered_b(ByVal grip_selection() As Object, ByVal _device As BaseShape)
 
         ' Any exception while raising the hover is swallowed, and nothing is reported.
         Try

@@ -80,16 +80,16 @@ Namespace VDFTypes
         Public Sub _deserialized_callback_ways_b_0()
             RemoveHandler _ways_b.Deserialized, AddressOf _deserialized_callback_ways_b_0
         End Sub
-        Public Sub _deserialized_callback_external_devices_b_0()
+        Public Sub _deserialized_callback_external_devices_b_0(o As LinearArrangement)
             _external_devices_b = New DeprecatedIncomerArrangement(_external_devices_b, True)
             _hook_external_devices_b()
             RemoveHandler _external_devices.Deserialized, AddressOf _deserialized_callback_external_devices_b_0
         End Sub
-        Public Sub _deserialized_callback_conductor_extensions_b_0()
+        Public Sub _deserialized_callback_conductor_extensions_b_0(o As LinearArrangement)
             _conductor_extensions_b = New DeprecatedIncomerArrangement(_conductor_extensions_b, True)
             RemoveHandler _conductor_extensions_b.Deserialized, AddressOf _deserialized_callback_conductor_extensions_b_0
         End Sub
-        Public Sub _deserialized_callback_devices_b_0()
+        Public Sub _deserialized_callback_devices_b_0(o As LinearArrangement)
             _devices_b = New DeprecatedIncomerArrangement(_devices_b, True)
             _hook_devices_b()
             RemoveHandler _devices.Deserialized, AddressOf _deserialized_callback_devices_b_0
@@ -152,7 +152,7 @@ Namespace VDFTypes
         ''' handler is removed from the loaded container, because that object held the subscription,
         ''' not the new wrapper.
         ''' </summary>
-        Public Sub _deserialized_callback_coupled_devices_a_0(_container As LayoutDependentArrangement)
+        Public Sub _deserialized_callback_coupled_devices_a_0(_container As LinearArrangement)
             _coupled_devices_a = New ReversibleArrangement(_container, False)
             _hook_coupler_devices_a()
 
@@ -163,7 +163,7 @@ Namespace VDFTypes
             ' above.
             _prepare_coupled_devices_a()
         End Sub
-        Public Sub _deserialized_callback_coupled_devices_b_0(_container As LayoutDependentArrangement)
+        Public Sub _deserialized_callback_coupled_devices_b_0(_container As LinearArrangement)
             _coupled_devices_b = New ReversibleArrangement(_container, False)
             _hook_coupler_devices_b()
 
@@ -177,7 +177,7 @@ Namespace VDFTypes
         ''' Version 1 path: the arrangement is kept as loaded and only re-transformed when some
         ''' device is out of orientation.
         ''' </summary>
-        Public Sub _deserialized_callback_coupled_devices_a()
+        Public Sub _deserialized_callback_coupled_devices_a(o As LinearArrangement)
             _hook_coupler_devices_a()
 
             RemoveHandler _coupled_devices_a.Deserialized, AddressOf _deserialized_callback_coupled_devices_a
@@ -187,7 +187,7 @@ Namespace VDFTypes
                 _prepare_coupled_devices_a()
             End If
         End Sub
-        Public Sub _deserialized_callback_coupled_devices_b()
+        Public Sub _deserialized_callback_coupled_devices_b(o As LinearArrangement)
             _hook_coupler_devices_b()
 
             RemoveHandler _coupled_devices_b.Deserialized, AddressOf _deserialized_callback_coupled_devices_b

@@ -343,7 +343,7 @@ Partial Public Class MultiPowerSource
     ''' satus is changed (hover, hidover, idle) grip action (select, move, pin) or Not coupled
     ''' </summary>
 
-    Public Sub _coupled_device_clicked_next(click As Click, grip_selection() As Object, _device As Device)
+    Public Sub _coupled_device_clicked_next(click As Click, grip_selection() As Object, _device As BaseShape)
         ' data(0) holds the grip flags plus the side marker, data(1) holds the device index in the
         ' first split of side b, and data(2) is True for the next side.
         Dim data(2) As Object
@@ -353,7 +353,7 @@ Partial Public Class MultiPowerSource
         _RaiseClicked(click, data, _device)
     End Sub
 
-    Public Sub _coupled_device_clicked_previous(click As Click, grip_selection() As Object, _device As Device)
+    Public Sub _coupled_device_clicked_previous(click As Click, grip_selection() As Object, _device As BaseShape)
         ' Same layout as the next-side click, using side a, with data(2) set to False for the
         ' previous side.
         Dim data(2) As Object
@@ -369,7 +369,7 @@ Partial Public Class MultiPowerSource
     ''' satus is changed (hover, hidover, idle) grip action (select, move, pin) or Not coupled
     ''' </summary>
 
-    Public Sub _coupled_device_hovered_next(grip_selection() As Object, _device As Device)
+    Public Sub _coupled_device_hovered_next(grip_selection() As Object, _device As BaseShape)
         ' Any exception raised while signalling the hover is discarded.
         Try
             Dim data(1) As Object
@@ -381,7 +381,7 @@ Partial Public Class MultiPowerSource
 
     End Sub
 
-    Public Sub _coupled_device_hovered_previous(grip_selection() As Object, _device As Device)
+    Public Sub _coupled_device_hovered_previous(grip_selection() As Object, _device As BaseShape)
         Try
             Dim data(1) As Object
             data(0) = GripSelection.Device Or GripSelection.PreviousCoupledDevice

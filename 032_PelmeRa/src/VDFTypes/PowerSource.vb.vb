@@ -211,8 +211,8 @@ Namespace VDFTypes
                     CType(c, vdFigure).PenColor = c._pen_vdcolor
                     If force_update OrElse (ElectricalOMCommon.GlobalData.UnderSchematicPrint AndAlso ElectricalOMCommon.GlobalData.PrintInactiveSourcesAsActive) Then c.Update()
                 Next
-                If Not sbb(CUInt(i)) Is Nothing Then
-                    Dim pl As PolyLine = CType(sbb(CUInt(i)).Internal, PolyLine)
+                If Not sbb.ConductorArray.ElementAtOrDefault(i) Is Nothing Then
+                    Dim pl As PolyLine = CType(sbb.ConductorArray(i).Internal, PolyLine)
                     Dim c As Integer = If(isinactive, 100, 255)
                     ' The supply polyline redraws only when its alpha actually changes, unless
                     ' forced or printing inactive sources as active.

@@ -527,7 +527,7 @@ Namespace VDFTypes
         ''' </summary>
         ''' <param name="obj"></param>
         ''' <remarks></remarks>
-        Public Sub _contact_deserialized_handler(obj As LayoutDependentArrangement)
+        Public Sub _contact_deserialized_handler(obj As LinearArrangement)
             ' Runs once: it detaches itself after hooking the restored contact's events and
             ' devices.
             _connect_handlers_contact()
@@ -541,7 +541,7 @@ Namespace VDFTypes
         ''' </summary>
         ''' <param name="obj"></param>
         ''' <remarks></remarks>
-        Public Sub _contact_deserialized_handler_0(obj As LayoutDependentArrangement) '_contact_array old style
+        Public Sub _contact_deserialized_handler_0(obj As LinearArrangement) '_contact_array old style
             ' The version 0 arrangement is wrapped rather than used directly, and the handler is
             ' removed from the wrapped object, not from _contact.
             _contact = New DeprecatedIncomerArrangement(obj, True)
@@ -902,7 +902,8 @@ Namespace VDFTypes
         ''' Does nothing until the receiver is registered with a document and has an absolute
         ''' orientation. Device orientation comes from the arrangement for that orientation.
         ''' </summary>
-        Protected Overridable Sub _prepare_device_for_transformation_internal(device As Device)
+        Protected Overridable Sub _prepare_device_for_transformation_internal(_shape As BaseShape)
+            Dim device As Device = _shape
             If Me.IsDocumentRegister AndAlso _absolute_orientation IsNot Nothing Then
                 _check_undo()
                 _update()
@@ -2740,7 +2741,7 @@ lpp:                If _element.Next Is Nothing Then Return _l
         ''' The receiver adds its contact-device flag, plus the empty-device flag where it applies,
         ''' to the grip selection. It also passes the device's index in module 0.
         ''' </summary>
-        Protected Sub _Device_Clicked(_click As PelmeRa.Primitives.Click, grip_selection() As Object, _device As Device)
+        Protected Sub _Device_Clicked(_click As PelmeRa.Primitives.Click, grip_selection() As Object, _device As BaseShape)
             Update()
             Dim grip_selection_a() As Object = CType(Array.CreateInstance(GetType(Object), 2), Object())
             grip_selection_a(0) = grip_selection(0) Or GripSelection.ContactDevice
@@ -2751,7 +2752,7 @@ lpp:                If _element.Next Is Nothing Then Return _l
         ''' <summary>
         ''' Exceptions are swallowed so hovering never interrupts the editor.
         ''' </summary>
-        Protected Sub _Device_Hovered(grip_selection() As Object, _device As Device)
+        Protected Sub _Device_Hovered(grip_selection() As Object, _device As BaseShape)
             Try
                 Dim grip_selection_a() As Object = CType(Array.CreateInstance(GetType(Object), 2), Object())
                 grip_selection_a(0) = grip_selection(0) Or GripSelection.ContactDevice
