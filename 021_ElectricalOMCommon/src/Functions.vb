@@ -141,11 +141,12 @@ Public Module Functions
         Return _GlobalData.ProjectsData(main)
     End Function
 
-    Public Sub InstallAccessUKFroms()
+    ''' <summary>Fetches the Access runtime installer from address (the maintenance menu gives it from its settings) and runs it.</summary>
+    Public Sub InstallAccessUKFroms(Optional address As String = "https://vendor-site.example/site/dl/AccessDatabaseEngine_X64.exe")
         Dim fn As String = getGUID() & ".exe"
 
         IO.File.WriteAllText(TempDirectory() & "access_runtime.bat", "powershell ""Import-Module BitsTransfer; Start-BitsTransfer '" &
-                             "https://vendor-site.example/site/dl/AccessDatabaseEngine_X64.exe" _
+                             address _
                              & "' '" & TempDirectory() & fn & "' " & vbNewLine)
         IO.File.AppendAllText(TempDirectory() & "access_runtime.bat", """" & TempDirectory() & fn & """ /passive")
 

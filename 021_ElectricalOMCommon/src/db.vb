@@ -315,10 +315,13 @@ Partial Public Class db
     ''' the end.
     ''' </summary>
     ''' <summary>
-    ''' A new board with the defaults below and nothing copied.
+    ''' A new board with the defaults below and nothing copied, and a key of its own that its
+    ''' name is built from ("DB_" and the key), as every board's is.
     ''' </summary>
     Public Sub New()
         Me.New(Nothing, 0)
+        Key = Functions.getGUID(False)
+        Name = "DB_" & Key
     End Sub
 
     Public Sub New(ByVal db As db, ByVal e As Integer)

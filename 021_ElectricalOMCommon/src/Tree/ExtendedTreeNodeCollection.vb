@@ -147,7 +147,7 @@ Namespace Tree
             Return Nodes.IndexOf(node)
         End Function
         Public Function Find(ByVal key As String, ByVal searchAllChildren As Boolean) As TreeNode()
-            Dim _result_array As TreeNode() = Nodes.Find(key, searchAllChildren)
+            Dim _result_array As System.Windows.Forms.TreeNode() = Nodes.Find(key, searchAllChildren)
             ' The result is a new array apart from the one Find returned. It is empty when nothing
             ' matches.
             Dim return_array As Array = Array.CreateInstance(GetType(TreeNode), _result_array.Length) 'array type

@@ -123,7 +123,7 @@ Public Class TreeNode
         [SUB_DISTRIBUTION_BOARD] = DB
         [switchDevice] = DB
         [db_bus] = DB
-        [db_element] = DB
+        [db_element] = FC
         [db_group] = DB
         [db_type] = DB
         [DBcircuit] = DB

@@ -127,6 +127,9 @@ Public Class TreeView
     End Property
     Public Shadows Property SelectedNode As TreeNode
         Get
+            ' A selected node taken out of the tree is no selection (Mono keeps it selected when the
+            ' change of selection its removal makes is cancelled).
+            If MyBase.SelectedNode IsNot Nothing AndAlso MyBase.SelectedNode.Parent Is Nothing AndAlso Not MyBase.Nodes.Contains(MyBase.SelectedNode) Then Return Nothing
             Return MyBase.SelectedNode
         End Get
         Set(value As TreeNode)
