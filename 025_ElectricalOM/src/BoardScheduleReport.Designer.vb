@@ -1,6 +1,7 @@
 Imports DevExpress.Drawing
 Imports System.ComponentModel
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class BoardScheduleReport
     Inherits DevExpress.XtraReports.UI.XtraReport
 

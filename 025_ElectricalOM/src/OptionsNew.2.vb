@@ -10,10 +10,14 @@ Partial Public Class OptionsNew
     'Required by the Windows Form Designer
 
     ''' <summary>
-    ''' Field initializers run before the constructor body, so this key is read when the form is
-    ''' created, before InitializeComponent.
+    ''' The program's settings key, opened at each use: under Mono an open key stops working once
+    ''' another handle on the same key is closed, as AutoSaveDirectory closes its own.
     ''' </summary>
-    Dim regKey As RegistryKey = ElectricalOMCommon.Functions.ValitadeRegistry()
+    Private ReadOnly Property regKey As RegistryKey
+        Get
+            Return ElectricalOMCommon.Functions.ValitadeRegistry()
+        End Get
+    End Property
     Private UnderLoad As Boolean = False
 
     Friend updateCalcs As Boolean = False

@@ -99,6 +99,8 @@ Partial Public Class OptionsNew
         Try
             If isLoad Then
                 TextBoxLogo.Text = CStr(_stored_value(TextBoxLogo.Name, ""))
+                ' A new project's info takes the logo path from the picture's Tag.
+                PictureBoxLogo.Tag = TextBoxLogo.Text
                 If TextBoxLogo.Text <> "" AndAlso IO.File.Exists(TextBoxLogo.Text) Then
                     Using image As New Bitmap(TextBoxLogo.Text)
                         PictureBoxLogo.Image = New Bitmap(image)

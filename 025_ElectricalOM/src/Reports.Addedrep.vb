@@ -91,10 +91,43 @@ End Class
 
 Public Class CircuitNotesReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    ''' <summary>The reports tab sets NoWarnings on the page it adds when no board has any.</summary>
+    Public Sub New()
+        Parameters.Add(New DevExpress.XtraReports.Parameters.Parameter With {.Name = "NoWarnings", .Type = GetType(Boolean), .Value = False, .Visible = False})
+    End Sub
 End Class
 
+''' <summary>
+''' The contents page of the reports tab: per chapter (Section) its heading, then its entries' titles
+''' with the page each starts on (ContentReportDataSet.Contents).
+''' </summary>
 Public Class ContentReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        DataMember = "Contents"
+        Dim header As New DevExpress.XtraReports.UI.PageHeaderBand With {.HeightF = 60}
+        header.Controls.AddRange({Field("[Labels.Project_label]", 0, 0, 650, 30, False), Field("[Labels.Report_label]", 0, 32, 650, 20, True)})
+        Dim chapter As New DevExpress.XtraReports.UI.GroupHeaderBand With {.HeightF = 24}
+        chapter.GroupFields.Add(New DevExpress.XtraReports.UI.GroupField("Section"))
+        chapter.Controls.Add(Field("[Heading]", 0, 2, 650, 20, True))
+        Dim detail As New DevExpress.XtraReports.UI.DetailBand With {.HeightF = 20}
+        Dim title = Field("[Title]", 10, 0, 580, 18, False)
+        title.Multiline = False
+        title.WordWrap = False
+        detail.Controls.AddRange({title, Field("[Page]", 600, 0, 50, 18, False)})
+        Dim footer As New DevExpress.XtraReports.UI.PageFooterBand With {.HeightF = 20}
+        footer.Controls.Add(Field("[Labels.License_label]", 0, 0, 650, 18, False))
+        Bands.AddRange(New DevExpress.XtraReports.UI.Band() {header, chapter, detail, footer})
+    End Sub
+
+    Private Shared Function Field(expression As String, x As Single, y As Single, w As Single, h As Single, bold As Boolean) As DevExpress.XtraReports.UI.XRLabel
+        Dim label As New DevExpress.XtraReports.UI.XRLabel With {.LocationFloat = New DevExpress.Utils.PointFloat(x, y), .SizeF = New SizeF(w, h), .Multiline = True,
+            .Font = New DevExpress.Drawing.DXFont("Arial", 9, If(bold, DevExpress.Drawing.DXFontStyle.Bold, DevExpress.Drawing.DXFontStyle.Regular))}
+        label.ExpressionBindings.Add(New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", expression))
+        Return label
+    End Function
 End Class
 
 Public Class DevicesSettingsReport
@@ -179,10 +212,20 @@ End Class
 
 Public Class VoltageDropReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    ''' <summary>The reports tab sets CtVisible from the project's use of current transformers.</summary>
+    Public Sub New()
+        Parameters.Add(New DevExpress.XtraReports.Parameters.Parameter With {.Name = "CtVisible", .Type = GetType(Boolean), .Value = False, .Visible = False})
+    End Sub
 End Class
 
 Public Class WarningReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    ''' <summary>The reports tab sets NoWarnings on the page it adds when no board has any.</summary>
+    Public Sub New()
+        Parameters.Add(New DevExpress.XtraReports.Parameters.Parameter With {.Name = "NoWarnings", .Type = GetType(Boolean), .Value = False, .Visible = False})
+    End Sub
 End Class
 
 Public Class ZsReport

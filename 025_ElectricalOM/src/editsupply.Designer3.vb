@@ -180,6 +180,7 @@ Partial Class editsupply
         Me.ComboBoxNEC_List.Name = "ComboBoxNEC_List"
         Me.ComboBoxNEC_List.TabIndex = 2
         Me.ComboBoxNEC_List.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxNEC_List.Items.AddRange(New Object() {"User defined source/origin point", "Transformer", "Generator"})
         Me.ComboBoxNEC_List.Visible = False
         '
         'PanelSourceCharacteristics
@@ -220,6 +221,7 @@ Partial Class editsupply
         Me.ComboBoxConnection.Name = "ComboBoxConnection"
         Me.ComboBoxConnection.TabIndex = 13
         Me.ComboBoxConnection.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxConnection.Items.AddRange(New Object() {"Star", "Delta"})
         '
         'PictureBoxConnection
         '
@@ -375,6 +377,7 @@ Partial Class editsupply
         Me.ComboBoxPhase.Name = "ComboBoxPhase"
         Me.ComboBoxPhase.TabIndex = 12
         Me.ComboBoxPhase.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxPhase.Items.AddRange(New Object() {"L1", "L2", "L3"})
         '
         'ComboBoxTN_Type
         '
@@ -391,6 +394,7 @@ Partial Class editsupply
         Me.ComboBoxTNCStype.Name = "ComboBoxTNCStype"
         Me.ComboBoxTNCStype.TabIndex = 14
         Me.ComboBoxTNCStype.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxTNCStype.Items.AddRange(New Object() {"PME", "PNB"})
         '
         'Label4
         '
@@ -718,6 +722,7 @@ Partial Class editsupply
         Me.ComboBoxBondingConductor.Name = "ComboBoxBondingConductor"
         Me.ComboBoxBondingConductor.TabIndex = 1
         Me.ComboBoxBondingConductor.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxBondingConductor.Items.AddRange(New Object() {"2.5", "4", "6", "10", "16", "25", "35", "50"})
         '
         'ComboBoxBondingMaterial
         '
@@ -726,6 +731,7 @@ Partial Class editsupply
         Me.ComboBoxBondingMaterial.Name = "ComboBoxBondingMaterial"
         Me.ComboBoxBondingMaterial.TabIndex = 2
         Me.ComboBoxBondingMaterial.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBoxBondingMaterial.Items.AddRange(New Object() {"Copper", "Aluminium", "Steel"})
         '
         'PictureBoxBonding
         '

@@ -473,13 +473,21 @@ Partial Public Class main
     ''' Bar 0 is the horizontal and 1 the vertical scroll bar, as in the Win32 scroll bar constants.
     ''' </summary>
     Private Function GetTreeViewScrollPos(ByVal treeView As Tree.TreeView) As Point
-        Return New Point(GetScrollPos(treeView.Handle, 0), GetScrollPos(treeView.Handle, 1))
+        ' Where user32 is not to be had (Mono), the position is not read; the tree keeps its own.
+        Try
+            Return New Point(GetScrollPos(treeView.Handle, 0), GetScrollPos(treeView.Handle, 1))
+        Catch ex As Exception
+            Return Point.Empty
+        End Try
     End Function
 
     Private Sub SetTreeViewScrollPos(ByVal treeView As Tree.TreeView, ByVal scrollPosition As Point)
         ' The last argument True redraws the bar after the position changes.
-        SetScrollPos(treeView.Handle, 0, scrollPosition.X, True)
-        SetScrollPos(treeView.Handle, 1, scrollPosition.Y, True)
+        Try
+            SetScrollPos(treeView.Handle, 0, scrollPosition.X, True)
+            SetScrollPos(treeView.Handle, 1, scrollPosition.Y, True)
+        Catch ex As Exception
+        End Try
     End Sub
 
 #End Region

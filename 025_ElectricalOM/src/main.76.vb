@@ -161,6 +161,15 @@ Partial Public Class main
         _schematics_control.DefaultSymbols.ShowDialog(Me)
 
         If _schematics_control.DefaultSymbols.updateDevices Then
+            RaiseAllDevices()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Every protective, RCD, incomer and isolator device of the project's boards and circuits is
+    ''' raised again, so it takes its symbol and details from the library as they are now.
+    ''' </summary>
+    Friend Sub RaiseAllDevices()
             Me.Cursor = Cursors.WaitCursor
             ' DisableLayout returns a token that must be passed back to EnableLayout. Layout stays
             ' suspended while every device is raised again, and the document is redrawn once at
@@ -185,7 +194,6 @@ Partial Public Class main
             _schematics_control._ptr_root.EnableLayout(u)
             _schematics_control.ActiveDoc.Redraw(True)
             Me.Cursor = Cursors.Default
-        End If
     End Sub
 
     Private Sub ToolStripButtonFollowSelection_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonFollowSelection.CheckedChanged

@@ -91,7 +91,7 @@ Partial Public Class mainform
                             ' Only the last path segment is kept. For example, ...\house.eom
                             ' becomes house_<dt>.eom in AutoSaveDir, and a name without .eom just
                             ' gets _<dt>.eom appended.
-                            ss = main.FILENAME_PATH.Split("\")
+                            ss = main.FILENAME_PATH.Split("\"c, Path.DirectorySeparatorChar)
                             name = ss(ss.Length - 1)
                             If Not name.EndsWith(".eom", StringComparison.OrdinalIgnoreCase) Then
                                 name = name & "_" & dt & ".eom"
@@ -348,7 +348,7 @@ Partial Public Class mainform
                             autosavefilenamename = main.FIRST_NAME & "_" & dt & ".eom"
                         Else
                             Dim ss() As String
-                            ss = main.FILENAME_PATH.Split("\")
+                            ss = main.FILENAME_PATH.Split("\"c, Path.DirectorySeparatorChar)
                             autosavefilenamename = ss(ss.Length - 1)
                             If Not autosavefilenamename.EndsWith(".eom", StringComparison.OrdinalIgnoreCase) Then
                                 autosavefilenamename = autosavefilenamename & "_" & dt & ".eom"

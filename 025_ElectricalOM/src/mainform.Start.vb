@@ -20,6 +20,9 @@ Partial Public Class mainform
         Electrical2OMeditionFunctions.methods = load_data.load_methods()
         Electrical2OMeditionFunctions.methods_descriptions = load_data.load_method_description()
         Electrical2OMeditionFunctions.cables = load_data.load_cables()
+        ' The published device index: each device is found by its id through its family's file.
+        InitVariables.ProdectiveDeviceSelector = New ElectricalOMCommon.pdselector2
+        InitVariables.ProdectiveDeviceSelector.Init()
         Text = "ElectricalOM " & My.Application.Info.Version.ToString()
         update_filemenu()
         _add_boq_export_menu(Me, EventArgs.Empty)

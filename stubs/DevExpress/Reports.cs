@@ -622,7 +622,7 @@ namespace DevExpress.XtraReports.UI
     }
 
     /// <summary>A report: bands of controls over a data source, made into pages by CreateDocument.</summary>
-    public class XtraReport : XtraReportBase, ISupportInitialize
+    public partial class XtraReport : XtraReportBase, ISupportInitialize
     {
         ReportUnit unit;
         PrintingSystem ps;
