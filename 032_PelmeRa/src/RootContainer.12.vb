@@ -231,7 +231,8 @@ Partial Public Class RootContainer
                     If _circuit Is Nothing Then Continue For
                     If _circuit.TreeNode Is Nothing Then Continue For
                     If _circuit.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Undefined OrElse _circuit.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Report Then Continue For
-                    Dim elem As element = _circuit.TreeNode
+                    Dim elem As element = TryCast(_circuit.TreeNode, element)
+                    If elem Is Nothing Then Continue For
                     If elem.ShowPages Then
                         elem.ApplyCalcs(_schematics_control._main.ToolStripButtonRefreshCalcs.Checked)
                         _circuit._recreate_db_labels()

@@ -31,8 +31,6 @@ Public Class PrintTests
                 SchematicJobTests.BuildNetwork(root, board)
                 Dim control = host._schematics_control
                 control.EnterDrawingMode(Nothing)
-                ' The engine's framed control gives its command line the document when the view makes its first one; the stand-in view does not say so.
-                control._DrawingCommands.CommandLine.SelectDocument(control.ActiveDoc)
                 Assert.True(control.DrawingMode)
                 ' Each window the print opens is noted and closed (until it is gone: the preview may also report that no printer is set up).
                 Dim shown As New List(Of String)

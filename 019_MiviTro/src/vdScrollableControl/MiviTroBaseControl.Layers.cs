@@ -199,11 +199,13 @@ namespace MiviTro.Professional.Control
             if (mDocument == null) SetActiveDocument(mComponent.Document);
         }
 
-        /// <summary>The document is initialized in the control once the control is created.</summary>
+        /// <summary>The document is initialized in the control once the control is created, and its
+        /// hosts are told of it as of a new document (the frame hands it to its command line).</summary>
         protected override void OnCreateControl()
         {
             base.OnCreateControl();
             if (mDocument != null && InitializeDocument != null) InitializeDocument(mDocument);
+            if (mDocument != null && AfterNewDocument != null) AfterNewDocument(mDocument);
             if (ControlCreated != null) ControlCreated();
         }
 
