@@ -15,7 +15,7 @@ Partial Public Module Revit
 
         ' Nothing is reset when the file is missing, so module state from an earlier run is left
         ' as it was.
-        If Not System.IO.File.Exists(_main.ProjectData.Revit_LinkPath & "\rvt_eom.xml") Then
+        If Not System.IO.File.Exists(_main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "rvt_eom.xml") Then
             System.Windows.Forms.MessageBox.Show("Error. Revit export file not found! Please select the Revit link directory...", "Error", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -58,7 +58,7 @@ Partial Public Module Revit
 
         Dim xdoc As Xml.Linq.XDocument
         ' Load throws on unreadable or malformed XML before any state or UI has been changed.
-        xdoc = Xml.Linq.XDocument.Load(_main.ProjectData.Revit_LinkPath & "\rvt_eom.xml")
+        xdoc = Xml.Linq.XDocument.Load(_main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "rvt_eom.xml")
         If xdoc Is Nothing OrElse xdoc.Root Is Nothing Then
             System.Windows.Forms.MessageBox.Show("Error in Revit export file. No data presented.", "Error", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             Exit Sub

@@ -348,17 +348,17 @@ Partial Public Module Revit
             ' Backups are taken before saving because Save replaces the files, and any existing
             ' .bak is overwritten. A failed backup only shows a warning, and the old export files
             ' are still replaced.
-            If System.IO.File.Exists(_main.ProjectData.Revit_LinkPath & "\eom_rvt.xml") Then
-                File.Copy(_main.ProjectData.Revit_LinkPath & "\eom_rvt.xml", _main.ProjectData.Revit_LinkPath & "\eom_rvt.xml.bak", True)
+            If System.IO.File.Exists(_main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt.xml") Then
+                File.Copy(_main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt.xml", _main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt.xml.bak", True)
             End If
-            If System.IO.File.Exists(_main.ProjectData.Revit_LinkPath & "\eom_rvt_panels.xml") Then
-                File.Copy(_main.ProjectData.Revit_LinkPath & "\eom_rvt_panels.xml", _main.ProjectData.Revit_LinkPath & "\eom_rvt_panels.xml.bak", True)
+            If System.IO.File.Exists(_main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt_panels.xml") Then
+                File.Copy(_main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt_panels.xml", _main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt_panels.xml.bak", True)
             End If
         Catch ex As Exception
             MessageBox.Show("Unable to make the export .bak files!" & vbCrLf & "Error:" & ex.Message, "Error", buttons:=MessageBoxButtons.OK, icon:=MessageBoxIcon.Warning)
         End Try
-        xDoc.Save(_main.ProjectData.Revit_LinkPath & "\eom_rvt.xml")
-        xDoc_panel.Save(_main.ProjectData.Revit_LinkPath & "\eom_rvt_panels.xml")
+        xDoc.Save(_main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt.xml")
+        xDoc_panel.Save(_main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt_panels.xml")
         _main.Cursor = Cursors.Default
         MessageBox.Show("Successful export ElectricalOM results file. Please import from Revit.", "Message", buttons:=MessageBoxButtons.OK, icon:=MessageBoxIcon.Information)
     End Sub

@@ -618,8 +618,7 @@ Namespace VDFTypes
             If side = FeederSide.One Then
                 If _external_devices(0).Count <= 0 Then
                     If Not ref Is Nothing AndAlso Not ref.Group Is Nothing Then
-                        ' Assumes the first group entry is a CircuitOM.
-                        Dim _circuit = CType(ref.Group.List(0), CircuitOM)
+                        Dim _circuit = TryCast(ref.Group.List(0), CircuitOM)
                         If Not _circuit Is Nothing AndAlso CType(_circuit.treenode, DistributionBoard).HideConductor Then
                             Dim _empty = New EmptyDeviceSupplyPadding(2)
                             _hook_handlers(_empty)
