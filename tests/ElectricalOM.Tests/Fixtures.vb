@@ -73,6 +73,20 @@ Partial Friend Module Ui
         t.SetValue(Nothing, value)
     End Sub
 
+    Function Ctl(Of T)(owner As Object, name As String) As T
+        Return CType(Member(owner, name), T)
+    End Function
+
+    ''' <summary>Chooses fileName in the file dialog Mono shows (its form holds the dialog); False for any other form.</summary>
+    Function ChooseFile(dialogForm As Form, fileName As String) As Boolean
+        Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim dlg As FileDialog = dialogForm.GetType().GetFields(flags).Select(Function(f) f.GetValue(dialogForm)).OfType(Of FileDialog)().FirstOrDefault()
+        If dlg Is Nothing Then Return False
+        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = fileName
+        GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(dlg, {Nothing, EventArgs.Empty})
+        Return True
+    End Function
+
     Function ProgramType(name As String) As Type
         Return GetType(Global.ElectricalOM.mainform).Assembly.GetType("ElectricalOM." & name, True)
     End Function
@@ -159,4 +173,57 @@ Friend Module Registered
         _published = True
     End Sub
 
+    Private _types As Boolean
+
+    ''' <summary>
+    ''' The installer's final-circuit types are not here either: the tests write the two the insert
+    ''' items name by default (kind 7, a three-phase load; kind 25, a single-phase "other" load) into
+    ''' the circuit types file and have the program read it again, once a run.
+    ''' </summary>
+    Sub WriteCircuitTypes()
+        If _types Then Return
+        Dim three As New Data.FinalCircuits.FinalCircuitType(3) With {.ID = "7", .DescriptionEn = "Three-phase load", .Watt = 10000, .PF = 0.9}
+        Dim one As New Data.FinalCircuits.FinalCircuitType(1) With {.ID = "25", .DescriptionEn = "Other load", .Watt = 2000, .PF = 0.95}
+        Call New XElement("FinalCircuitTypes", three.XElement, one.XElement).Save(GlobalData.FileFinalCircuitTypes)
+        GlobalData.ReloadFinalCircuitTypes()
+        _types = True
+    End Sub
+
+    ''' <summary>Calls the handler the menu item is joined to, as its click does; an error it lets out is noted.</summary>
+    Sub Click(project As Global.ElectricalOM.main, handler As String, item As String, texts As List(Of String))
+        texts.AddRange(Answering(Of Form)(
+            Sub()
+                Try
+                    Invoke(project, handler, Member(project, item), EventArgs.Empty)
+                Catch ex As Exception
+                    texts.Add("EXC " & handler & " " & ex.ToString())
+                End Try
+            End Sub, Nothing))
+    End Sub
+
+    ''' <summary>A supply, a board under it from its menu item, and a three- and a single-phase circuit under the board.</summary>
+    Function BuildNetwork(texts As List(Of String)) As Network
+        Dim net As New Network
+        texts.AddRange(Answering(Of Form)(Sub() net.Project = OpenProject(), Nothing))
+        texts.AddRange(Answering(Of Form)(Sub() net.Supply = InsertSupply(net.Project), Nothing))
+        net.Project.TreeView1.SelectedNode = net.Supply
+        Click(net.Project, "TPNToolStripMenuItem_Click", "TPNToolStripMenuItem", texts)
+        Dim board = CType(net.Supply.Nodes(0), db)
+        Xunit.Assert.Equal(12, board.Nodes.Count)
+        net.Project.TreeView1.SelectedNode = board
+        Click(net.Project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
+        net.Project.TreeView1.SelectedNode = board
+        Click(net.Project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
+        net.ThreePhase = CType(board.Nodes(0), element)
+        net.SinglePhase = CType(board.Nodes(1), element)
+        Return net
+    End Function
+
 End Module
+
+Friend Class Network
+    Public Project As Global.ElectricalOM.main
+    Public Supply As supply
+    Public ThreePhase As element
+    Public SinglePhase As element
+End Class

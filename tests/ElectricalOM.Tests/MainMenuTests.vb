@@ -48,16 +48,6 @@ Public Class MainMenuTests
         Return texts
     End Function
 
-    ''' <summary>Chooses fileName in the file dialog Mono shows (its form holds the dialog); False for any other form.</summary>
-    Private Shared Function ChooseFile(dialogForm As Form, fileName As String) As Boolean
-        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-        Dim dlg As FileDialog = dialogForm.GetType().GetFields(flags).Select(Function(f) f.GetValue(dialogForm)).OfType(Of FileDialog)().FirstOrDefault()
-        If dlg Is Nothing Then Return False
-        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = fileName
-        GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(dlg, {Nothing, EventArgs.Empty})
-        Return True
-    End Function
-
     ''' <summary>The main window's menu item clicked: its handler called as the click reaches it.</summary>
     Private Shared Function Click(window As Global.ElectricalOM.mainform, item As String) As Action
         Return Sub() Invoke(window, item & "_Click", Member(window, item), EventArgs.Empty)

@@ -11,22 +11,6 @@ Public Class NetworkTests
         WriteCircuitTypes()
     End Sub
 
-    Private Shared _types As Boolean
-
-    ''' <summary>
-    ''' The installer's final-circuit types are not here either: the tests write the two the insert
-    ''' items name by default (kind 7, a three-phase load; kind 25, a single-phase "other" load) into
-    ''' the circuit types file and have the program read it again.
-    ''' </summary>
-    Private Shared Sub WriteCircuitTypes()
-        If _types Then Return
-        Dim three As New Data.FinalCircuits.FinalCircuitType(3) With {.ID = "7", .DescriptionEn = "Three-phase load", .Watt = 10000, .PF = 0.9}
-        Dim one As New Data.FinalCircuits.FinalCircuitType(1) With {.ID = "25", .DescriptionEn = "Other load", .Watt = 2000, .PF = 0.95}
-        Call New XElement("FinalCircuitTypes", three.XElement, one.XElement).Save(GlobalData.FileFinalCircuitTypes)
-        GlobalData.ReloadFinalCircuitTypes()
-        _types = True
-    End Sub
-
     ''' <summary>A board from its menu item under the supply, then a three-phase and a single-phase final circuit under it.</summary>
     <Fact>
     Public Sub BoardAndFinalCircuitsGoUnderTheSupplyAndOnTheSchematic()
@@ -157,43 +141,6 @@ Public Class NetworkTests
                 Assert.Contains(texts, Function(t) t.Contains("Please choose L1 phase"))
                 Assert.Equal(before, board.Nodes.Cast(Of Object)().ToList())
             End Sub)
-    End Sub
-
-    Private Class Network
-        Public Project As Global.ElectricalOM.main
-        Public Supply As supply
-        Public ThreePhase As element
-        Public SinglePhase As element
-    End Class
-
-    ''' <summary>A supply, a board under it from its menu item, and a three- and a single-phase circuit under the board.</summary>
-    Private Shared Function BuildNetwork(texts As List(Of String)) As Network
-        Dim net As New Network
-        texts.AddRange(Answering(Of Form)(Sub() net.Project = Registered.OpenProject(), Nothing))
-        texts.AddRange(Answering(Of Form)(Sub() net.Supply = Registered.InsertSupply(net.Project), Nothing))
-        net.Project.TreeView1.SelectedNode = net.Supply
-        Click(net.Project, "TPNToolStripMenuItem_Click", "TPNToolStripMenuItem", texts)
-        Dim board = CType(net.Supply.Nodes(0), db)
-        Assert.Equal(12, board.Nodes.Count)
-        net.Project.TreeView1.SelectedNode = board
-        Click(net.Project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
-        net.Project.TreeView1.SelectedNode = board
-        Click(net.Project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
-        net.ThreePhase = CType(board.Nodes(0), element)
-        net.SinglePhase = CType(board.Nodes(1), element)
-        Return net
-    End Function
-
-    ''' <summary>Calls the handler the menu item is joined to, as its click does; an error it lets out is noted.</summary>
-    Private Shared Sub Click(project As Global.ElectricalOM.main, handler As String, item As String, texts As List(Of String))
-        texts.AddRange(Answering(Of Form)(
-            Sub()
-                Try
-                    Invoke(project, handler, Member(project, item), EventArgs.Empty)
-                Catch ex As Exception
-                    texts.Add("EXC " & handler & " " & ex.ToString())
-                End Try
-            End Sub, Nothing))
     End Sub
 
     ''' <summary>Runs the action answering Yes to the question boxes it asks; gives their captions.</summary>

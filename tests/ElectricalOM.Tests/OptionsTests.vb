@@ -14,10 +14,6 @@ Public Class OptionsTests
         Invoke(project, "ΡυθμίσειςToolStripMenuItem_Click", Member(project, "ΡυθμίσειςToolStripMenuItem"), EventArgs.Empty)
     End Sub
 
-    Private Shared Function Ctl(Of T)(owner As Object, name As String) As T
-        Return CType(Member(owner, name), T)
-    End Function
-
     Private Shared Sub OpenMaterialCost(project As Global.ElectricalOM.main)
         Invoke(project, "ΚόστοςΥλικώνToolStripMenuItem_Click", Member(project, "ΚόστοςΥλικώνToolStripMenuItem"), EventArgs.Empty)
     End Sub

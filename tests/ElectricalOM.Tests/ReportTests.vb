@@ -199,14 +199,6 @@ Public Class ReportTests
         field.SetValue(Nothing, [Enum].Parse(field.FieldType, method))
     End Sub
 
-    ''' <summary>Chooses fileName in the file dialog Mono shows (its form holds the dialog).</summary>
-    Private Shared Sub ChooseFile(dialogForm As Form, fileName As String)
-        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-        Dim dlg As FileDialog = dialogForm.GetType().GetFields(flags).Select(Function(f) f.GetValue(dialogForm)).OfType(Of FileDialog)().First()
-        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = fileName
-        GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(dlg, {Nothing, EventArgs.Empty})
-    End Sub
-
     Private Shared Function PdfText(file As String, Optional page As Integer = 0) As String
         Return Run("pdftotext", If(page > 0, "-f " & page & " -l " & page & " ", "") & "-layout """ & Local(file) & """ -")
     End Function

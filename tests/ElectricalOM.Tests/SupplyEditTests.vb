@@ -9,10 +9,6 @@ Public Class SupplyEditTests
         ProgramData.PrepareFrames()
     End Sub
 
-    Private Shared Function Ctl(Of T)(owner As Object, name As String) As T
-        Return CType(Member(owner, name), T)
-    End Function
-
     ''' <summary>A project window with a three-phase supply, the device library its incomer names published.</summary>
     Private Shared Function ProjectWithSupply(texts As List(Of String)) As Global.ElectricalOM.main
         PublishDeviceLibrary()
