@@ -382,7 +382,7 @@ Partial Public Class SchematicsControl
 #End Region
 
 #Region "Language Settings"
-    Private Sub BaseControl_KeyUp(sender As Object, e As KeyEventArgs)
+    Private Sub BaseControl_KeyUp(sender As Object, e As KeyEventArgs) Handles BaseControl.KeyUp
         ' Outside drawing mode, releasing any key clears the shift multi-selection and
         ' orthogonal-move flags.
         If DrawingMode OrElse Root Is Nothing Then Exit Sub

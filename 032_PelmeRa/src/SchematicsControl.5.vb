@@ -218,7 +218,7 @@ Partial Public Class SchematicsControl
         Next
     End Sub
 
-    Private Sub BaseControl_vdKeyDown(e As KeyEventArgs, ByRef cancel As Boolean)
+    Private Sub BaseControl_vdKeyDown(e As KeyEventArgs, ByRef cancel As Boolean) Handles BaseControl.vdKeyDown
         If DrawingMode Then Exit Sub
         If Root Is Nothing Then Exit Sub
 

@@ -14,6 +14,19 @@ Partial Public Class SchematicsControl
         Next
     End Sub
 
+    ''' <summary>The view's own mouse events go first to the page frame's move, then to the viewport's and the content figure's right-click menus; what one of them takes the view does not handle.</summary>
+    Private Sub BaseControl_vdMouseDown(e As MouseEventArgs, ByRef cancel As Boolean) Handles BaseControl.vdMouseDown
+        cancel = _frame_mouse_down(e)
+    End Sub
+
+    Private Sub BaseControl_vdMouseMove(e As MouseEventArgs, ByRef cancel As Boolean) Handles BaseControl.vdMouseMove
+        cancel = _frame_mouse_move(e)
+    End Sub
+
+    Private Sub BaseControl_vdMouseUp(e As MouseEventArgs, ByRef cancel As Boolean) Handles BaseControl.vdMouseUp
+        cancel = _frame_mouse_up(e) OrElse _viewport_mouse_up(e) OrElse _content_figure_mouse_up(e)
+    End Sub
+
     ''' <summary>Refreshes every legend, table and schedule of the schematics.</summary>
     Public Sub RefreshContent()
         _main.RefreshAllSchematicContent()

@@ -84,7 +84,7 @@ Partial Public Class PanelControl
     Protected _left_to_right As Boolean = True
     Protected _modules_per_panel As UInt32 = 12
     Protected _working_drawings As WorkindraraRo
-    Protected _template_form As PanelTemplate
+    Protected _template_form As New PanelTemplate
     Protected _panels_pending_placement As List(Of Shape)
     Protected _pending_placement As Boolean
     Protected _panels_placement As Placement
@@ -709,7 +709,7 @@ Partial Public Class PanelControl
         Dim _component As New vdDocumentComponent()
         Dim _doc As String
 
-        _doc = Path.GetFullPath(".\slots.vdml")
+        _doc = Path.GetFullPath("." & Path.DirectorySeparatorChar & "slots.vdml")
         _component.Document.ImportFromFile(_doc)
 
 

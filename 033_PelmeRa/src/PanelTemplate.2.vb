@@ -51,7 +51,7 @@ Partial Public Class PanelTemplate
                 Next
             Catch ex As Exception
                 If Not Directory.Exists(path) Then
-                    Directory.CreateDirectory("Data\StoredDetails\")
+                    Directory.CreateDirectory(panel_details_directory)
                 End If
                 ' On any load failure the document restarts as an empty StoredDetails root, so the
                 ' save below writes a file holding only the new record.
@@ -60,7 +60,7 @@ Partial Public Class PanelTemplate
 
         Else
             If Not Directory.Exists(path) Then
-                Directory.CreateDirectory("Data\StoredDetails\")
+                Directory.CreateDirectory(panel_details_directory)
             End If
             doc.LoadXml("<?xml version=" & """1.0""" & " encoding=""utf-8"" ?><StoredDetails></StoredDetails>")
         End If
@@ -214,7 +214,7 @@ Partial Public Class PanelTemplate
         ' method returns with an empty list and without enabling the edit buttons.
         Try
             If Not File.Exists(path) Then
-                File.Create(path)
+                File.Create(path).Close()
             End If
 
             XMLDoc.Load(path)

@@ -33,12 +33,12 @@ Partial Public Class PanelTemplate
 
     Friend NODE As String = "BOARDVIEW"
     Private panel_root_directory As String = "Data"
-    Private panel_details_directory As String = panel_root_directory & "\StoredDetails"
+    Private panel_details_directory As String = IO.Path.Combine(panel_root_directory, "StoredDetails")
     ''' <summary>
-    ''' This relative path resolves to Data\StoredDetails\BoardViews.eld under the process's current
+    ''' This relative path resolves to Data/StoredDetails/BoardViews.eld under the process's current
     ''' working directory.
     ''' </summary>
-    Private path As String = panel_details_directory & "\BoardViews.eld"
+    Private path As String = IO.Path.Combine(panel_details_directory, "BoardViews.eld")
     Private XMLDoc As New XmlDocument
 
     Friend WithEvents Panel3 As Panel

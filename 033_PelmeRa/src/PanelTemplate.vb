@@ -148,7 +148,7 @@ Partial Public Class PanelTemplate
                     If childNode.Name = NODE Then
                         ' A matching element without a "name" attribute throws here and ends the
                         ' whole lookup through the outer Catch.
-                        If childNode.Attributes.Item("name").Value.ToUpper = name.ToUpper Then
+                        If childNode.Attributes("name").Value.ToUpper = name.ToUpper Then
                             xmlNode = childNode
                             Exit For
                         End If

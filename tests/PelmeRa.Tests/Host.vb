@@ -91,3 +91,29 @@ Partial Public Class TestMain
         End Get
     End Property
 End Class
+
+Partial Public Class TestMain
+    ''' <summary>The board front view the project window holds, whose drawing the front view's figures take their blocks from.</summary>
+    Public _panel_control As PanelControl
+
+    ''' <summary>
+    ''' The project window's node copy as the front view reaches it: a new node of the same kind
+    ''' carrying the original's own board data (021's fields), outside any tree.
+    ''' </summary>
+    Public Function copy_any(node As Tree.TreeNode, Optional AllNodes As Boolean = True) As Tree.TreeNode
+        Dim copy = CType(Activator.CreateInstance(node.GetType()), Tree.TreeNode)
+        Dim t = node.GetType()
+        While t IsNot Nothing AndAlso t.Assembly Is GetType(db).Assembly
+            For Each f In t.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
+                If Not GetType(Tree.ExtendedTreeNodeCollection).IsAssignableFrom(f.FieldType) Then f.SetValue(copy, f.GetValue(node))
+            Next
+            t = t.BaseType
+        End While
+        Return copy
+    End Function
+End Class
+
+Partial Public Class TestMainForm
+    ''' <summary>The main window's undo and redo buttons, which the drawing toolbar's state is mirrored to.</summary>
+    Public ReadOnly BarButtonItemUndo As New ToolStripButton, BarButtonItemRedo As New ToolStripButton
+End Class

@@ -29,7 +29,9 @@ Public Class SaveReadBackTests
                 Dim root = host.Open()
                 Dim board As db = Nothing
                 AddBoardSymbol(root._doc)
-                SchematicJobTests.BuildNetwork(root, board)
+                Dim s = SchematicJobTests.BuildNetwork(root, board)
+                Dim outlines = {SchematicJobTests.BoxOf(s), SchematicJobTests.BoxOf(board), Figure(s).BoundingBox}
+                Dim facing = CType(Figure(s), VDFTypes.Receiver)._real_receiver_orientation().GetType()
                 Dim places = New Tree.TreeNode() {board}.Concat(board.Nodes.Cast(Of Tree.TreeNode)()).Select(Function(n) Figure(n).BoundingBox).ToList()
                 Dim entities = root._doc.Model.Entities.Count
 
@@ -81,6 +83,12 @@ Public Class SaveReadBackTests
                     Dim b = Figure(n).BoundingBox
                     Assert.True(b.Min.AreEqual(places(i).Min) AndAlso b.Max.AreEqual(places(i).Max), n.Text & " at " & b.Min.ToString() & " / " & b.Max.ToString())
                     i += 1
+                Next
+                ' So do the supply's symbol (facing the same way) and the supply's and board's outlines.
+                Assert.Same(facing, CType(Figure(sup), VDFTypes.Receiver)._real_receiver_orientation().GetType())
+                Dim outlines2 = {SchematicJobTests.BoxOf(sup), SchematicJobTests.BoxOf(board2), Figure(sup).BoundingBox}
+                For i = 0 To 2
+                    Assert.True(outlines2(i).Min.AreEqual(outlines(i).Min) AndAlso outlines2(i).Max.AreEqual(outlines(i).Max), i & ": " & outlines(i).Min.ToString() & " / " & outlines(i).Max.ToString() & " -> " & outlines2(i).Min.ToString() & " / " & outlines2(i).Max.ToString())
                 Next
             End Sub)
     End Sub

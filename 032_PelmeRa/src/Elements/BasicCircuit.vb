@@ -632,8 +632,10 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         ' Only the outermost call receives a key from _enable_copying_for_undo. Nested calls, made
         ' while the base records the undo state, get Nothing and leave the flag alone.
         ' CopyingForUndo therefore stays True until the call that raised it finishes.
+        ' A nested call comes from the copy being made (its figures still name this circuit) and
+        ' records nothing more.
         Dim _g = _enable_copying_for_undo()
-        MyBase._check_undo()
+        If _g IsNot Nothing Then MyBase._check_undo()
         If _g IsNot Nothing Then
             _disable_copying_for_undo(_g)
         End If

@@ -392,6 +392,7 @@ Namespace Layouts
                         _info._element = _supply
                         _info._source = _triplet._supply.Internal
                         _info._source_group = _source
+                        _info._pad_from_supply = _p_d
                         _p_0 = _direction._way
                         _p_1 = _o.Clone
                         ' The route point blends the way with the box origin, using the lead

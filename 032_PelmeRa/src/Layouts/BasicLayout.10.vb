@@ -250,7 +250,7 @@ Namespace Layouts
         Public Overridable Sub _AddNode(node As Tree.TreeNode) Implements Primitives.LayoutOM._AddNode
             Dim root = _obtain_root_container()
             ' This is the text after the last dot of the full type name. Only "element" and
-            ' "DistributionBoard" create a circuit.
+            ' "db" (the distribution board) create a circuit.
             Dim tp = node.GetType().ToString().Split(".").Last()
             Dim node_obj As Object = node
             Dim c = TryCast(node.ExtendedTag, CircuitOM)
@@ -346,7 +346,7 @@ Namespace Layouts
 
                             _general_initialization(c, node, index)
                         End If
-                    Case "DistributionBoard"
+                    Case "db"
                         Dim lid = Me.DisableLayout()
                         element._find_phase(node)
                         Dim e = DirectCast(node, DistributionBoard)

@@ -273,7 +273,7 @@ Namespace Layouts
         ''' anyway.
         ''' </summary>
         Public Overridable Sub _SendForInitialLayout(ByVal where As Primitives.CircuitOM) Implements Primitives.LayoutOM._SendForInitialLayout
-            If Not Me._no_layout And Not Me._obtain_root_container.NoLayout Then
+            If Not Me._no_layout AndAlso Me._obtain_root_container() IsNot Nothing AndAlso Not Me._obtain_root_container.NoLayout Then
                 Dim _layout As Primitives.LayoutOM = TryCast(where, Primitives.LayoutOM)
                 If Me.CompactedMode Then
                     If Not _layout Is Nothing Then
@@ -315,7 +315,7 @@ Namespace Layouts
         End Sub
 
         Public Overridable Sub _SendForInitialLayout(ByVal where As Primitives.CircuitOM, ByVal index As UInt32) Implements Primitives.LayoutOM._SendForInitialLayout
-            If Not Me._no_layout And Not Me._obtain_root_container.NoLayout Then
+            If Not Me._no_layout AndAlso Me._obtain_root_container() IsNot Nothing AndAlso Not Me._obtain_root_container.NoLayout Then
                 Dim _layout As Primitives.LayoutOM = TryCast(where, Primitives.LayoutOM)
                 If (_layout Is Nothing OrElse Not _layout._acting_extension) And Not Me.NeedsLayout Then
                     If Not _layout Is Nothing Then

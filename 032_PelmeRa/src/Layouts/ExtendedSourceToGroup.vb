@@ -519,7 +519,7 @@ Namespace Layouts
         Overrides Sub _AddNode(node As Tree.TreeNode)
 
             ' The dispatch keys on the last segment of the node's runtime type name, so only a
-            ' type named exactly DistributionBoard takes the board branch. Subclasses fall to the
+            ' type named exactly db (the distribution board) takes the board branch. Subclasses fall to the
             ' element branch.
             Dim _kind As String = node.GetType.ToString.Split(".").Last
 
@@ -545,7 +545,7 @@ Namespace Layouts
             ' each kind below, and put back at the end, so nested adds see the value chosen for
             ' their own kind.
             Dim _old_value As Boolean = ElectricalOMCommon.Functions.SkipExtensionForImportSpeed
-            If _kind.CompareTo("DistributionBoard") = 0 Then
+            If _kind.CompareTo("db") = 0 Then
                 Dim _db As DistributionBoard = node
                 If _db.isSplitDB Then
                     ' Split boards set the skip flag only when this source's node is not a

@@ -188,7 +188,7 @@ Namespace Layouts
 #Region "document supplies"
         Public Overridable Sub _document_supplies(doc As vdDocument)
 
-            For Each supply As SingleSourceOM In _supplies
+            For Each supply As Object In _supplies
                 If Not supply Is Nothing Then
 
                     If TypeOf supply Is SingleSourceOM Then

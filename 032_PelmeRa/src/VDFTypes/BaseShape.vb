@@ -136,6 +136,7 @@ Namespace VDFTypes
             ' The page the shape stands on, by the number the schematic's serialization gave it.
             For Each _entry As SerializationEntry In info
                 If _entry.Name = "_layer" AndAlso RootContainer._deserialized_layers IsNot Nothing Then MyBase.Layer = RootContainer._obtain_layer_from_id(CInt(_entry.Value))
+                If _entry.Name = "_pending_preparations" Then PendingPreparations = CBool(_entry.Value)
             Next
         End Sub
 
@@ -178,6 +179,7 @@ Namespace VDFTypes
             _write_label(info, "_label_one", _label_one)
             _write_label(info, "_label_two", _label_two)
             If Layer IsNot Nothing AndAlso RootContainer._serialized_layers IsNot Nothing Then info.AddValue("_layer", RootContainer._obtain_id_from_layer(Layer))
+            info.AddValue("_pending_preparations", PendingPreparations)
         End Sub
 
         Public Overridable Overloads Function Clone() As BaseShape Implements GraphicOM.Clone
@@ -507,7 +509,7 @@ Namespace VDFTypes
         End Sub
 
         Public Sub _set_label_two(label As String)
-            _apply_label_two(label, True)
+            If _label_two Is Nothing Then _label_two = _new_label(label, _label_two_pen_color) Else _label_two.TextString = label
         End Sub
 
         Public Overridable Sub _general_label(label As String)
@@ -523,7 +525,7 @@ Namespace VDFTypes
         End Sub
 
         Public Sub _check_label_two()
-            If _label_two IsNot Nothing AndAlso String.IsNullOrEmpty(_label_two.TextString) Then _label_two = Nothing
+            If _label_two Is Nothing Then _label_two = _new_label("", _label_two_pen_color)
         End Sub
 
         Public Function label_text() As String

@@ -49,9 +49,12 @@ Namespace VDFTypes
 #Enable Warning IDE1006 ' Naming rules violation: Name should be prefixed with an underscore
         Public Overrides Function _extent_q() As Double
             ' Reports the block height scaled by the X factor. With width 4, height 1 and _extent
-            ' 2 this returns 0.5. A block width of 0 makes this non-finite.
-            Dim xscale = _extent / _insert.Block.BoundingBox.Width
-            Return _insert.Block.BoundingBox.Height * xscale
+            ' 2 this returns 0.5. A block width of 0 makes this non-finite. A reduced bridge (a copy
+            ' not drawn yet) has no insert: its own block serves, and without one the base extent.
+            Dim _b As vdBlock = If(_insert IsNot Nothing AndAlso _insert.Block IsNot Nothing, _insert.Block, _block)
+            If _b Is Nothing Then Return MyBase._extent_q()
+            Dim xscale = _extent / _b.BoundingBox.Width
+            Return _b.BoundingBox.Height * xscale
         End Function
 #Enable Warning IDE1006 ' Naming rules violation: Name should be prefixed with an underscore
         Public Overrides Function Clone() As BaseShape

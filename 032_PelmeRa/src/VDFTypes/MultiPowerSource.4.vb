@@ -302,12 +302,12 @@ Namespace VDFTypes
    lindex -= 1
   End Sub
 
-  Public Sub _remove_incomer_cpd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+  Public Overloads Sub _remove_incomer_cpd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As LabelProperties)
    _check_undo()
    _find_and_remove_device(Of CPD)(index, lindex, _label_properties)
   End Sub
 
-  Public Sub _remove_incomer_rcd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As LabelProperties)
+  Public Overloads Sub _remove_incomer_rcd(index As UInteger, ByRef lindex As Object, ByRef _label_properties As LabelProperties)
    _check_undo()
    _find_and_remove_device(Of RCD)(index, lindex, _label_properties)
   End Sub

@@ -639,14 +639,14 @@ Namespace VDFTypes
         End Sub
 
         ''' <summary>
-        ''' Orientation is written as an integer. The three label settings are written only when not
+        ''' Orientation is written as an integer, and only when set. The three label settings are written only when not
         ''' default, so a receiver without them loads with defaults. Version 1 is always written, so
         ''' a reload takes the _DESERIALIZE_CONTACT_1 path.
         ''' </summary>
         Public Overrides Sub GetObjectData(info As System.Runtime.Serialization.SerializationInfo, _
                                                    context As System.Runtime.Serialization.StreamingContext)
             MyBase.GetObjectData(info, context)
-            info.AddValue("_receiver_orientation_int", OrientationToInt(_receiver_orientation))
+            If _receiver_orientation IsNot Nothing Then info.AddValue("_receiver_orientation_int", OrientationToInt(_receiver_orientation))
             info.AddValue("_contact", _contact)
             info.AddValue("_conductor_label", conductor_label)
             info.AddValue("_db_labels", _to_byte(_db_labels))

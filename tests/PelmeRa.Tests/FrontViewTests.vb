@@ -1,0 +1,157 @@
+Imports ElectricalOMCommon
+Imports PelmeRa
+Imports Xunit
+
+Public Class FrontViewTests
+    Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        ProgramData.PrepareCircuitType()
+        PrepareMotorType()
+        PublishDeviceLibrary()
+    End Sub
+
+    Private Const MotorKind As String = "T-MOTOR"
+
+    ''' <summary>A custom three-phase circuit type, as <see cref="ProgramData.LightingKind"/> is a single-phase one.</summary>
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Shared Sub PrepareMotorType()
+        If GlobalData.CustomFinalCircuitTypes.Data("3").ContainsKey(MotorKind) Then Return
+        Dim t As New Data.FinalCircuits.FinalCircuitType With {.ID = MotorKind, .Phase = 3, .DefaultSymbolName = "General"}
+        GlobalData.CustomFinalCircuitTypes.Data("3").Add(MotorKind, t)
+        GlobalData.CustomFinalCircuitTypes.ThreePhaseFinalCircuitTypes.Add(t)
+    End Sub
+
+    Private Shared _published As Boolean
+
+    ''' <summary>
+    ''' The installer's protective-device library is not here: one generic type C MCB (the id every
+    ''' new board and circuit names), published as the device editor publishes it, and the device
+    ''' index read again as at a start after the install. Values made up, plausible for 10 kA MCBs.
+    ''' </summary>
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Shared Sub PublishDeviceLibrary()
+        If _published Then Return
+        Dim curve = Function(name As String, pts As Double(,)) New XElement(name, Enumerable.Range(0, pts.GetLength(0)).Select(Function(i) New XElement("P", New XAttribute("x", pts(i, 0) * 6), New XAttribute("y", pts(i, 1)))))
+        Dim device = New XElement("D", New XAttribute("Id", "D974045FD52292B4A1FDA04"), New XAttribute("Rating", 6),
+                                  New XElement("BCs", New XElement("BC", New XAttribute("V", 415), New XAttribute("Icu", 10), New XAttribute("Ics", 7.5)),
+                                                      New XElement("BC", New XAttribute("V", 240), New XAttribute("Icu", 10), New XAttribute("Ics", 7.5))),
+                                  curve("CurveMax", {{1.45, 3600}, {2, 300}, {3, 60}, {5, 20}, {9.99, 5}, {10, 0.01}}),
+                                  curve("CurveMin", {{1.13, 3600}, {1.5, 600}, {2.5, 60}, {4.99, 10}, {5, 0.01}}))
+        Dim source = IO.Path.Combine(IO.Path.GetTempPath(), "eom-devices-" & Guid.NewGuid().ToString("N") & ".xml")
+        Call New XElement("Manufactures", New XElement("M", New XAttribute("Name", "Generic"), New XAttribute("Version", 1),
+            New XElement("T", New XAttribute("Id", "TESTMCB"), New XAttribute("Name", "MCB"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.MCB)),
+                New XElement("F", New XAttribute("Id", "TESTMCBC"), New XAttribute("Name", "MCB Type C"), New XAttribute("Compliance", "EN 60898"),
+                             New XAttribute("TrippingType", 0), New XAttribute("MCBCurveType", "C"), New XElement("Devices", device))))).Save(source)
+        Assert.True(PublishDevs.jv({source, "_g"}))
+        IO.File.Delete(source)
+        Dim selector = Electrical2OMeditionPDFunctions._PotectiveDeviceSelector
+        GetType(pdselector2).GetField("_isInit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(selector, False)
+        selector.Init()
+        _published = True
+    End Sub
+
+    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return CType(parent.Controls.Find(name, True).Single(), T)
+    End Function
+
+    ''' <summary>
+    ''' The board front view: a distribution board fed from the switchboard, with two single-phase
+    ''' circuits and a three-phase one, opened in PanelForm as a host opens it; a template stored
+    ''' and chosen in the template form gets the board one occupant per circuit on its panel, in
+    ''' way order, three slots wide for the three-phase one, each on the front view's page.
+    ''' </summary>
+    <Fact>
+    Sub BoardFrontViewHasAnOccupantPerCircuit()
+        Ui.Run(
+            Sub()
+                Dim host As New TestMain
+                Dim root = host.Open()
+                Dim sb As db = Nothing
+                SchematicJobTests.BuildNetwork(root, sb)
+                Dim id = root.DisableRedraw()
+                Dim board As New db With {.Text = "DB1", .isSwitchboard = False, .type = 3, .useCPD = False,
+                                          .useIncomerSC = False, .useIncomerEarth = False, .use_isolating_switch = False, ._ways_value = 0}
+                sb.Nodes.Add(board)
+                For Each ph In {1, 1, 3}
+                    board.Nodes.Add(New element With {.Text = "C" & board.Nodes.Count + 1, .type = ph, .useCPD = True, .kind = If(ph = 3, MotorKind, ProgramData.LightingKind)})
+                Next
+                root.EnableRedraw(id, True)
+                Application.DoEvents()
+                Dim group = CType(board.ExtendedTag, Primitives.GroupOM)
+
+                ' The front view reads its files relative to the working folder, the program's folder: a folder of the test's own.
+                Dim before = Environment.CurrentDirectory
+                Environment.CurrentDirectory = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-front-" & Guid.NewGuid().ToString("N"))).FullName
+                Try
+                    ' A template store holding no template yet, as the form reads it.
+                    IO.Directory.CreateDirectory(IO.Path.Combine("Data", "StoredDetails"))
+                    IO.File.WriteAllText(IO.Path.Combine("Data", "StoredDetails", "BoardViews.eld"), "<?xml version=""1.0"" encoding=""utf-8"" ?><StoredDetails></StoredDetails>")
+
+                    ' A message the front view shows is noted and closed.
+                    Dim shown As New List(Of String)
+                    Dim watch As New Timer With {.Interval = 300}
+                    AddHandler watch.Tick, Sub()
+                                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal).ToList()
+                                                   shown.Add(f.Text)
+                                                   f.Close()
+                                               Next
+                                           End Sub
+                    watch.Start()
+                    ' The installer ships the front view's block library in the program's folder; a plain one here.
+                    Using c As New MiviTro.Professional.Components.vdDocumentComponent()
+                        For Each n In {"_standard_panel", "_standard_occupant"}
+                            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(c.Document, n)
+                            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(c.Document, New MiviTro.Geometry.gPoint(0, 0, 0), 1, 4, 0))
+                            c.Document.Blocks.AddItem(b)
+                            b.Update()
+                        Next
+                        c.Document.SaveAs(IO.Path.GetFullPath("slots.vdml"))
+                    End Using
+
+                    host.TreeView1.SelectedNode = board
+                    ' The front view opened as a host opens it, and its Insert Panel clicked.
+                    Dim open = Function()
+                                   Dim form As New PanelForm
+                                   host._panel_control = form.Controls.OfType(Of PanelControl)().Single()
+                                   form.Show()
+                                   host._panel_control.Initialize(host)
+                                   CType(Find(Of ToolStripContainer)(host._panel_control, "ToolStripContainer1").TopToolStripPanel.Controls(0), ToolStrip).Items("ToolStripButtonInsertPanel").PerformClick()
+                                   Application.DoEvents()
+                                   Return form
+                               End Function
+                    ' The board's occupants, panel by panel, and whether each is on the front view's page.
+                    Dim occupants = Function()
+                                        Dim found As New List(Of StandardOccupant)
+                                        For Each p In group._panels.OfType(Of StandardPanel)()
+                                            found.AddRange(p._slots.Where(Function(o) o IsNot Nothing AndAlso Not found.Contains(o)).Distinct())
+                                        Next
+                                        Dim entities = host._panel_control.vdfBaseControl.ActiveDocument.ActiveLayOut.Entities.Cast(Of Object)().ToList()
+                                        Return found.Select(Function(o) o.GetType().Name & "/" & o._slots_required & "/" & entities.Contains(o)).ToArray()
+                                    End Function
+
+                    Dim first = open()
+                    Dim template = Application.OpenForms.OfType(Of PanelTemplate)().Single()
+                    Find(Of RadioButton)(template, "RadioButton6").Checked = True
+                    Find(Of TextBox)(template, "TextBox1").Text = "Phases continued"
+                    Find(Of Button)(template, "Button5").PerformClick()
+                    Find(Of ListBox)(template, "ListBox1").SelectedIndex = 0
+                    Find(Of Button)(template, "OK_Button").PerformClick()
+                    Application.DoEvents()
+                    Dim built = occupants()
+                    first.Close()
+                    ' Opened again, the board is rebuilt from the template it keeps, with no template form.
+                    open()
+                    Dim rebuilt = occupants()
+                    watch.Dispose()
+
+                    Assert.Empty(shown)
+                    Dim expected = {"StandardOccupant/1/True", "StandardOccupant/1/True", "ThreePhaseOccupant/3/True"}
+                    Assert.Equal(expected, built)
+                    Assert.Equal(expected, rebuilt)
+                Finally
+                    Environment.CurrentDirectory = before
+                End Try
+            End Sub)
+    End Sub
+End Class
