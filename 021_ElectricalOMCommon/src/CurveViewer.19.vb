@@ -43,7 +43,6 @@ Partial Public Class CurveViewer
             TotalLayout
             TimeCurve
             Inrush
-            Curve
         End Enum
 
 #End Region

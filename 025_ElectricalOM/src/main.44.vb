@@ -268,6 +268,9 @@ Partial Public Class main
         If ΥπολογισμόςΤελικώνΚυκλωμάτωνToolStripMenuItem.Checked OrElse ForceCalcElements Then
             NeedsRecalc = False
         End If
+        If ΔιάκρυσηΛειτουργίαςToolStripMenuItem.Checked OrElse ForceCalcDiscrimination Then
+            NeedsRecalcDiscrimination = False
+        End If
         If fault Then
             NeedsRecalc = True
         End If

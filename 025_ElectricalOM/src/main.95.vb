@@ -252,8 +252,8 @@ Partial Public Class main
 
     Private Function _warning_row_image(index As Integer) As Drawing.Image
         Dim count As Integer = ImageList2.Images.Count
-        ' Indexes at or beyond the list size are not cached and go straight to the ImageList.
-        If index >= count Then Return ImageList2.Images(index)
+        ' An index beyond the list (the tree's images are not in the resources) gives a row without image.
+        If index >= count Then Return Nothing
         ' The cache is rebuilt whenever the image count changes, so cached entries always
         ' match the current list.
         If _warning_row_images Is Nothing OrElse _warning_row_images.Length <> count Then

@@ -247,6 +247,12 @@ Partial Public Class main
             Dim cosf As Double
             If board IsNot Nothing Then
                 ib = If(n = 0, board.IB_L1, If(n = 1, board.IB_L2, board.IB_L3))
+                ' With the calculations menu's "voltage drop by the overload level of the device"
+                ' a distribution circuit carries its device's effective rating, as its report rows show.
+                If ΠτώσηΤάσηςΣταΚυκλώματαΔιανομηςΜεΒάσηΤοΕπίπεδοΥπερφόρτωσηςΤουΜέσουΠροστασίαςToolStripMenuItem.Checked AndAlso board.Inn > 0 Then
+                    Dim voltStep As Double = board.VoltageStepForFaultLevel
+                    ib = board.getInnEffective(board.Inn, board, voltStep, Nothing)
+                End If
                 cosf = If(n = 0, board.PF_L1, If(n = 1, board.PF_L2, board.PF_L3))
             Else
                 ib = If(shares(n) > 0, element.Ib, 0)
@@ -339,6 +345,25 @@ Partial Public Class main
                              If(en, "The upstream RCD type " & parentDb._RCD_TYPE_FOR_COORDINATION & " is weaker than the type " & rcdType & " of this circuit: an RCD upstream must be at least of the downstream type.",
                                     "Ο τύπος " & parentDb._RCD_TYPE_FOR_COORDINATION & " του RCD ανάντη είναι ασθενέστερος από τον τύπο " & rcdType & " αυτού του κυκλώματος: το RCD ανάντη πρέπει να είναι τουλάχιστον του τύπου κατάντη."),
                              ImportantErrorTxt, EnumWarningCategories.Other)
+            End If
+
+            ' Selectivity with the upstream device, while the calculations menu's switch is on or a
+            ' recalculation forces it: the verdicts the selectivity tab's icon and the report's
+            ' circuit selection read.
+            If ΔιάκρυσηΛειτουργίαςToolStripMenuItem.Checked OrElse ForceCalcDiscrimination Then
+                element.SCDiscriminationIsOk = Functions.CheckDiscriminationSCMain(element, "cable")
+                element.EarthDiscriminationIsOk = If(Functions.CheckDiscriminationSCMain(element, "cable", True), 1, 0)
+                element.DiscriminationWarning = Not element.SCDiscriminationIsOk OrElse element.EarthDiscriminationIsOk = 0
+                If Not element.SCDiscriminationIsOk Then
+                    _add_warning(Warnings, element, "Selectivity is not achieved during overcurrent",
+                                 "Selectivity warning with upstream device. The protective device is not suitable for selective use during overcurrent with the upstream protective device",
+                                 ImportantErrorTxt, EnumWarningCategories.Discrimination)
+                End If
+                If element.EarthDiscriminationIsOk = 0 Then
+                    _add_warning(Warnings, element, "Selectivity is not achieved during earth fault",
+                                 "Selectivity warning with upstream device. The protective device is not suitable for selective use during earth fault with the upstream protective device",
+                                 ImportantErrorTxt, EnumWarningCategories.Discrimination)
+                End If
             End If
 
             If element.SPD OrElse (board IsNot Nothing AndAlso board._useIncomerSPD) Then SPDChecks(element.SPDSettings, Warnings, element)

@@ -130,7 +130,7 @@ Partial Public Class CurveViewer
 
         ' The old legend is already removed, so it also disappears whenever any of these
         ' conditions fails.
-        If logScale Is Nothing OrElse CurveType <> curveInstance.EnumCurveTypes.Curve OrElse SelectedCircuit Is Nothing OrElse OverloadCurve Is Nothing OrElse OverloadCurve.PolylineMaxCurve.visibility <> vdFigure.VisibilityEnum.Visible Then Exit Sub
+        If logScale Is Nothing OrElse CurveType <> curveInstance.EnumCurveTypes.TimeAmps OrElse SelectedCircuit Is Nothing OrElse OverloadCurve Is Nothing OrElse OverloadCurve.PolylineMaxCurve.visibility <> vdFigure.VisibilityEnum.Visible Then Exit Sub
 
         Dim dx As Double = 2
         ' The legend row sits 3 units lower when the motor curve is visible.
@@ -192,7 +192,7 @@ Partial Public Class CurveViewer
         If Not _IsInit Then Exit Sub
         ActiveCurveType = ct
         Dim trace_flag As Boolean
-        If ActiveCurveType = CurveInstance.EnumCurveTypes.Curve Then
+        If ActiveCurveType = CurveInstance.EnumCurveTypes.TimeAmps Then
             _PDViewer.ToolStripButtonSettingGripsVisible_Click(Nothing, Nothing)
         Else
             For Each ds As curveInstance In Me.CurveInstances
@@ -218,7 +218,7 @@ Partial Public Class CurveViewer
             If ds.DeviceIn.LetThroughPoints.Count > 0 And ct = CurveInstance.EnumCurveTypes.Letthrough Then
                 trace_flag = True
             End If
-            If ds.DeviceIn.RCD_Adjustable OrElse ds.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay OrElse (ds.DeviceIn.CurveMaxPoints.Count > 0 OrElse ds.DeviceIn.CurveRCDMaxPoints.Count > 0 OrElse (ds.DeviceIn.Settings IsNot Nothing AndAlso ds.DeviceIn.Settings.Count > 0)) AndAlso ct = CurveInstance.EnumCurveTypes.Curve Then
+            If ds.DeviceIn.RCD_Adjustable OrElse ds.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay OrElse (ds.DeviceIn.CurveMaxPoints.Count > 0 OrElse ds.DeviceIn.CurveRCDMaxPoints.Count > 0 OrElse (ds.DeviceIn.Settings IsNot Nothing AndAlso ds.DeviceIn.Settings.Count > 0)) AndAlso ct = CurveInstance.EnumCurveTypes.TimeAmps Then
                 trace_flag = True
             End If
 
