@@ -1,7 +1,7 @@
 Imports System.Collections.Generic
 Imports System.Runtime.InteropServices
 
-Friend Module BoqOrder
+Partial Friend Module BoqOrder
     ''' <summary>
     ''' The Windows shell comparison treats runs of digits as numbers, so "Outdoor 2" sorts before
     ''' "Outdoor 10".
@@ -13,7 +13,7 @@ Friend Module BoqOrder
     ''' <summary>Naturalne porównywanie opisów (Big TDC Outdoor 1, 2, 3 ...).</summary>
     Public Function NaturalCompare(a As String, b As String) As Integer
         ' Nothing compares as empty text.
-        Return StrCmpLogicalW(If(a, ""), If(b, ""))
+        Return StrCmpLogical(If(a, ""), If(b, ""))
     End Function
 
     ''' <summary>Porównuje wiersze do sortowania automatycznego.</summary>

@@ -169,7 +169,7 @@ Partial Public Class CircuitDetailsDataGrids
         ' Spares and elements other than boards and circuits never take an element edit.
         If el Is Nothing OrElse TypeOf el Is ElectricalOMCommon.spare Then Return False
         If el.TreeNodeType <> ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Board AndAlso _
-           el.TreeNodeType <> ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Circuit Then
+           el.TreeNodeType <> ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Then
             Return False
         End If
         ' Board Location applies only to boards, never to circuits.

@@ -619,7 +619,7 @@ Public MustInherit Class CircuitEditorBase
     End Function
 
     ''' <summary>The conductor sizes, mm², a cpc is chosen from.</summary>
-    Private Shared ReadOnly CPCSizes As Double() = {1, 1.5, 2.5, 4, 6, 10, 16, 25, 35, 50, 70, 95, 120, 150, 185, 240, 300, 400, 500, 630}
+    Protected Shared ReadOnly CPCSizes As Double() = {1, 1.5, 2.5, 4, 6, 10, 16, 25, 35, 50, 70, 95, 120, 150, 185, 240, 300, 400, 500, 630}
 
     Private Shared Function SizeAtLeast(csa As Double) As Double
         For Each c In CPCSizes

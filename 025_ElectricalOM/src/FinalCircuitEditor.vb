@@ -138,6 +138,15 @@ Public Class FinalCircuitEditor
             DescriptionShowPf = this.ShowPf
             DescriptionShowDutyIb = this.ShowDutyIb
             DescriptionShowLoadEndVolts = this.ShowLoadEndVolts
+            ' The line and cpc conductor sizes, as the minimum sizes update (MinCableSizes) sets them.
+            ComboBox4.Items.Clear()
+            ComboBox8.Items.Clear()
+            For Each csa As Double In CPCSizes
+                ComboBox4.Items.Add(csa)
+                ComboBox8.Items.Add(csa)
+            Next
+            ComboBox4.SelectedIndex = ComboBox4.Items.IndexOf(this.s1)
+            ComboBox8.SelectedIndex = ComboBox8.Items.IndexOf(this.s2)
         Finally
             flag_load = prevLoad
         End Try
@@ -160,6 +169,8 @@ Public Class FinalCircuitEditor
         this._MotorStartingVoltageDrop = CDbl(NumericUpDownMotorStartingVoltageDropLimit.Value)
         this._UseMotorContribution = CheckBoxMotorContrubution.Checked
         this._useMotorStartingVoltageDrop = CheckBoxMotorStartingVoltage.Checked
+        If ComboBox4.SelectedItem IsNot Nothing Then this.s1 = CDbl(ComboBox4.SelectedItem)
+        If ComboBox8.SelectedItem IsNot Nothing Then this.s2 = CDbl(ComboBox8.SelectedItem)
     End Sub
 
     Private Sub PVEditor_OnChange() Handles PVEditor.OnChange

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports ElectricalOMCommon
 Public Class MinCableSizes
 
-    Friend Shared path As String = ElectricalOMCommon.Functions.DataDirectory() & "\MinCableSizes.dat"
+    Friend Shared path As String = System.IO.Path.Combine(ElectricalOMCommon.Functions.DataDirectory(), "MinCableSizes.dat")
     Friend _main As main
 
 #Region "I/O"
