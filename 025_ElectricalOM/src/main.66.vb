@@ -43,7 +43,7 @@ Partial Public Class main
         If Not TreeView1.SelectedNode Is Nothing Then
             j = 0
             'test if a spare will be replaced or a jb added
-            If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.element Then
+            If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then
                 If Not CType(TreeView1.SelectedNode, db).isSwitchboard Then ' if it is normal db
                     For Each objx In TreeView1.SelectedNode.Nodes
                         ' Stops at the first spare that is neither occupied by a switchboard nor
@@ -110,7 +110,7 @@ Partial Public Class main
                 NewDB.CPC_Installation = "Separate conductor"
             End If
 
-            If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.element Then
+            If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then
                 ' DC is inherited from the parent, except under an inverter transformer, which
                 ' gives AC. Any DC transformer parent gives DC.
                 NewDB.DC = IIf(CType(TreeView1.SelectedNode, db)._TransformerInverter = False, CType(TreeView1.SelectedNode, db).DC, False) _
@@ -175,7 +175,7 @@ Partial Public Class main
                 Else
                     NewDB.kind_description = "Κουτί σύνδεσης"
                 End If
-                If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.element Then
+                If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then
                     ' A junction box under an inverter-load db is bidirectional on its incomer.
                     If CType(TreeView1.SelectedNode, db).InverterLoad Then
                         NewDB.BiDir = True
@@ -318,10 +318,10 @@ Partial Public Class main
 
             ' Under a switchboard of kind "102" a CPD is used. The rectifier/inverter block below
             ' can turn it off again.
-            If oldNode.TreeNodeType = TreeNode.EnumTreeNodeType.element AndAlso CType(oldNode, db).isSwitchboard And CType(oldNode, db).kind = "102" Then
+            If oldNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard AndAlso CType(oldNode, db).isSwitchboard And CType(oldNode, db).kind = "102" Then
                 NewDB.useCPD = True
             End If
-            If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.element Then
+            If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then
                 Dim tr As db = CType(TreeView1.SelectedNode, db)
                 ' Under a rectifier/inverter or an inverter load, PV defaults apply: no CPD, a PV
                 ' fuse, 33 kA, a 2x1C 1.5 mm² solar cable, and Class 2.
@@ -353,7 +353,7 @@ Partial Public Class main
             ' supply.
             If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.supply Then
                 NewDB.PremisesSettings = CType(TreeView1.SelectedNode, supply).PremisesSettings.Clone()
-            ElseIf TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.element Then
+            ElseIf TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then
                 NewDB.PremisesSettings = CType(TreeView1.SelectedNode, db).PremisesSettings.Clone()
             ElseIf Not TreeView1.SelectedNode Is Nothing AndAlso TypeOf TreeView1.SelectedNode.Parent Is db Then
                 NewDB.PremisesSettings = CType(TreeView1.SelectedNode.Parent, db).PremisesSettings.Clone()
@@ -372,7 +372,7 @@ Partial Public Class main
                     If NewDB.Color = Color.Gray Then NewDB.phaseForSwitchBoard = "L3"
             End Select
 
-            If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.element Then
+            If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then
                 Dim tr As db = CType(TreeView1.SelectedNode, db)
 
                 If tr.IsSplitPhase Then
@@ -408,7 +408,7 @@ Partial Public Class main
             If keepSender Then
                 'Mirror operation
                 Select Case TreeView1.SelectedNode.TreeNodeType
-                    Case TreeNode.EnumTreeNodeType.supply, TreeNode.EnumTreeNodeType.element
+                    Case TreeNode.EnumTreeNodeType.supply, TreeNode.EnumTreeNodeType.DistributionBoard
                         oldParent = CType(TreeView1.SelectedNode, db)
                         ' These values are saved because the mirror copy below is followed by
                         ' restoring them. The new node keeps its own kind, identity and converter
@@ -421,7 +421,7 @@ Partial Public Class main
                         backupKey = NewDB.Key
                         backupName = NewDB.Name
                         'element independent calcs elements
-                        If oldParent.TreeNodeType = TreeNode.EnumTreeNodeType.element Then
+                        If oldParent.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then
                             NewDB._mirror(oldParent)
                         Else
                             NewDB._element_mirror(oldParent)
@@ -453,7 +453,7 @@ Partial Public Class main
                         ' The undo step opens before the removal, so removal and insertion undo as
                         ' one step.
                         undoId = BeginUndo(NewDB.kind_description & " replace with", True, False)
-                        If Not oldParent.Parent Is Nothing AndAlso oldParent.Parent.TreeNodeType = TreeNode.EnumTreeNodeType.element Then
+                        If Not oldParent.Parent Is Nothing AndAlso oldParent.Parent.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then
                             pr = CType(oldParent.Parent, db)
 
                             If pr.isSwitchboard Then
@@ -463,7 +463,7 @@ Partial Public Class main
                                 oldParent.Remove()
                                 pr.ExtendedTag._disable_circuit_add_remove_handler = False
                                 pr.Nodes.Insert(idxOldNode, NewDB)
-                                If oldParent.TreeNodeType = TreeNode.EnumTreeNodeType.element AndAlso CType(oldParent, TreeNode).Nodes.Count > 0 Then
+                                If oldParent.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard AndAlso CType(oldParent, TreeNode).Nodes.Count > 0 Then
                                     ' Children of the removed node, except spares, are copied into
                                     ' the new node.
                                     For Each elem As element In CType(oldParent, TreeNode).Nodes
@@ -503,7 +503,7 @@ Partial Public Class main
                     oldNode.Nodes.Add(NewDB)
                     NewDB.Color = Color.Sienna
 
-                ElseIf oldNode.TreeNodeType = TreeNode.EnumTreeNodeType.element Then
+                ElseIf oldNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then
                     ' Under a switchboard the node is appended. Under a normal db it replaces
                     ' spare j and takes its colour.
                     If CType(oldNode, db).isSwitchboard Then
