@@ -192,8 +192,8 @@ Partial Public Class main
             ' The message file is deleted on every toggle, on and off. Failures to delete are
             ' ignored.
             Try
-                If System.IO.File.Exists(ProjectData.Revit_LinkPath & "\eom_rvt_msg.xml") = True Then
-                    System.IO.File.Delete(ProjectData.Revit_LinkPath & "\eom_rvt_msg.xml")
+                If System.IO.File.Exists(ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt_msg.xml") = True Then
+                    System.IO.File.Delete(ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt_msg.xml")
                 End If
             Catch ex As Exception
 

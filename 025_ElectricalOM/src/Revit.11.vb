@@ -60,7 +60,7 @@ Partial Public Module Revit
                     can_set = True
                 End If
                 If can_set Then
-                    Dim path As String = _main.ProjectData.Revit_LinkPath & "\eom_rvt_msg.xml"
+                    Dim path As String = _main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt_msg.xml"
                     Dim xdoc As New XDocument
 
                     Dim id_str As String = rvt_id
@@ -94,7 +94,7 @@ Partial Public Module Revit
     Public Sub Rvt_GetSelection(ByVal _main As main, Optional ByVal silent As Boolean = True)
         Try
             If Not _main.ProjectData.Revit_LinkPath Is Nothing AndAlso _main.ProjectData.Revit_LinkPath.Length > 0 Then
-                Dim path As String = _main.ProjectData.Revit_LinkPath & "\eom_rvt_msg.xml"
+                Dim path As String = _main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt_msg.xml"
 
 
                 If Not File.Exists(path) Then
@@ -134,7 +134,7 @@ Partial Public Module Revit
         If Not GlobalData.RevitEnabled Then Exit Sub
         Try
             If Not _main.ProjectData.Revit_LinkPath Is Nothing AndAlso _main.ProjectData.Revit_LinkPath.Length > 0 Then
-                Dim path As String = _main.ProjectData.Revit_LinkPath & "\eom_rvt_res.xml"
+                Dim path As String = _main.ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "eom_rvt_res.xml"
 
                 Dim xdoc As New XDocument
 

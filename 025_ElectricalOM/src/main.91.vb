@@ -71,7 +71,7 @@ Partial Public Class main
         End If
         ' AndAlso means the sync path is checked only after the user confirms.
         If MessageBox.Show("Start Sync from Revit process? Please confirm.", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions)) = DialogResult.OK AndAlso checkRevitSyncPath(False) Then
-            Dim xdoc = XDocument.Load(ProjectData.Revit_LinkPath & "\rvt_eom.xml")
+            Dim xdoc = XDocument.Load(ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "rvt_eom.xml")
 
             Dim ID As String = tt.Rvt_Key
             ' Every elementOM entry must have a Rvt_Key child, or reading its Value throws.

@@ -129,9 +129,9 @@ Partial Public Class PlanDesign
         Dim CustomItems As New List(Of ToolStripItem)
 
         SymbolsLibraryControl.PlanControl = Me
+        SymbolsLibraryControl.Init()
         Me.SplitContainer5.Panel2.Controls.Add(Me.SymbolsLibraryControl)
         Me.SymbolsLibraryControl.Dock = DockStyle.Fill
-        SymbolsLibraryControl.Init()
 
         AddArrowBlock() '--> add arrow for grips
         setCustomVDFSupportPath()
