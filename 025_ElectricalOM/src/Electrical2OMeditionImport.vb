@@ -334,7 +334,7 @@ Module Electrical2OMeditionImport
 
                     If EndHere Then
                         If FlagKA Then
-                            For Each Item In dfamily.Elements()
+                            For Each Item As XElement In dfamily.Elements()
                                 ' The rating is compared as text with the item's "R" attribute.
                                 ' For adjustable RCD families the first item is taken whatever its
                                 ' rating.

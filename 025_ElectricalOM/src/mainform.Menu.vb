@@ -99,6 +99,45 @@ Partial Public Class mainform
         End Using
     End Sub
 
+    ''' <summary>Import, ELECTRICAL2 OM edition project: the chosen .elx file becomes a new project.</summary>
+    Private Sub ELECTRICAL2OMEditionProjectToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ELECTRICAL2OMEditionProjectToolStripMenuItem.Click
+        Electrical2OMeditionImport.ImportElectrical2OMedition()
+    End Sub
+
+    ''' <summary>Export, Tysoft EasyCert: the active supply's boards and circuits.</summary>
+    Private Sub TysoftEasyCertToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TysoftEasyCertToolStripMenuItem.Click
+        Dim m As main = _menu_active_main()
+        If m Is Nothing OrElse m.ActiveSupply Is Nothing Then Exit Sub
+        Dim file As String = _export_file_name(m, "Tysoft EasyCert (*.easycert)|*.easycert", ".easycert")
+        If file Is Nothing Then Exit Sub
+        TySoftExport.TySoftExportSupply(m.ActiveSupply).Save(file)
+        MessageBox.Show("Successful export of Tysoft EasyCert file", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ''' <summary>Export, Electra Form: the active supply's boards and circuits.</summary>
+    Private Sub ElectraFormToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ElectraFormToolStripMenuItem.Click
+        Dim m As main = _menu_active_main()
+        If m Is Nothing OrElse m.ActiveSupply Is Nothing Then Exit Sub
+        Dim file As String = _export_file_name(m, "Electra Form (*.json)|*.json", ".json")
+        If file Is Nothing Then Exit Sub
+        IO.File.WriteAllText(file, ElectraFormsExport.ElectraFormsExportSupply(m.ActiveSupply))
+        MessageBox.Show("Successful export of Electra Form file", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ''' <summary>The file an export is written to, named after the active supply; Nothing when cancelled.</summary>
+    Private Function _export_file_name(m As main, filter As String, extension As String) As String
+        Using dialog As New SaveFileDialog
+            Try
+                dialog.InitialDirectory = InitVariables.LastDir
+            Catch ex As Exception
+            End Try
+            dialog.Filter = filter
+            dialog.FileName = ElectricalOMCommon.Functions.convertStringToValidFileName(m.ActiveSupply.Text) & extension
+            If dialog.ShowDialog(Me) <> DialogResult.OK Then Return Nothing
+            Return dialog.FileName
+        End Using
+    End Function
+
     ''' <summary>File, Quick Cable Calc: a new project kept unsaved, for a calculation not meant to be kept.</summary>
     Private Sub QuickCableCalcToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles QuickCableCalcToolStripMenuItem.Click
         Dim before As main = ActiveMain
@@ -228,6 +267,46 @@ Partial Public Class mainform
 
     Private Sub KnowladgebaseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles KnowladgebaseToolStripMenuItem.Click
         ElectricalOMCommon.Functions.OpenFileWebSiteProccess(_help_address("knowledgebase.html"))
+    End Sub
+
+    ''' <summary>Help, About.</summary>
+    Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
+        Using box As New AboutBox
+            box.ShowDialog(Me)
+        End Using
+    End Sub
+
+    ''' <summary>Training (shown by its key in the project window): the training centre.</summary>
+    Private Sub TrainingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TrainingToolStripMenuItem.Click
+        TrainingCentre.ShowTraining(Me)
+    End Sub
+
+#End Region
+
+#Region "Support"
+
+    ''' <summary>Support, Activate: the activation dialog of the start, kept open.</summary>
+    Private Sub ActivateToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ActivateToolStripMenuItem.Click
+        Using dialog As New ActivationInternetElectricalCalc With {.cont = True}
+            dialog.ShowDialog(Me)
+        End Using
+    End Sub
+
+    ''' <summary>Support, Update: the licence server is asked for a newer version.</summary>
+    Private Sub UpdateToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UpdateToolStripMenuItem.Click
+        LicenseManager.CheckForUpdateElectricalCalc(False)
+    End Sub
+
+    ''' <summary>Support, web site: the Settings value WebSiteAddress, else where the help files are.</summary>
+    Private Sub GARVAVIKWebSiteToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles GARVAVIKWebSiteToolStripMenuItem1.Click
+        Dim address As String = Nothing
+        Try
+            Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Functions.regPathToMyApp & "\Settings")
+                If key IsNot Nothing Then address = CStr(key.GetValue("WebSiteAddress", Nothing))
+            End Using
+        Catch ex As Exception
+        End Try
+        ElectricalOMCommon.Functions.OpenFileWebSiteProccess(If(String.IsNullOrEmpty(address), _help_address(""), address))
     End Sub
 
 #End Region
