@@ -28,7 +28,7 @@ Partial Public Class MaterialCost
 
         '===
         ActiveXMLNode = XMLNodesListItems(ListBox1.SelectedItem)
-        ActiveXMLNode.Attributes.Item("isDefault").Value = "True"
+        ActiveXMLNode.Attributes("isDefault").Value = "True"
         Try
             XMLDoc.Save(path)
         Catch ex As Exception
@@ -36,7 +36,7 @@ Partial Public Class MaterialCost
         End Try
         ' This runs whether or not the save succeeded; the in-memory document already holds the
         ' change.
-        ListBox1.Items.Item(ListBox1.Items.IndexOf(ActiveXMLNode.Attributes.Item("name").Value)) = "[Active] " & ActiveXMLNode.Attributes.Item("name").Value
+        ListBox1.Items.Item(ListBox1.Items.IndexOf(ActiveXMLNode.Attributes("name").Value)) = "[Active] " & ActiveXMLNode.Attributes("name").Value
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
@@ -57,7 +57,7 @@ Partial Public Class MaterialCost
         For Each node In XMLDoc.DocumentElement.ChildNodes
             ' The name match ignores case, which is stricter than the Hashtable key check at the
             ' Add below.
-            If node.Attributes.Item("name").Value.ToUpper = TextBox1.Text.ToUpper Then
+            If node.Attributes("name").Value.ToUpper = TextBox1.Text.ToUpper Then
                 MessageBox.Show("A record exist with the same description! Please give a different description", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
             End If
@@ -209,7 +209,7 @@ Partial Public Class MaterialCost
         If MessageBox.Show("Please confirm the deletion", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> Windows.Forms.DialogResult.No Then
             Dim bIsActive As Boolean = False
             Dim sString As String = ""
-            If ActiveXMLNode.Attributes.Item("isDefault").Value = "True" Then bIsActive = True
+            If ActiveXMLNode.Attributes("isDefault").Value = "True" Then bIsActive = True
             For Each key As String In XMLNodesListItems.Keys
                 If XMLNodesListItems(key) Is ActiveXMLNode Then
                     sString = key
@@ -306,7 +306,7 @@ Partial Public Class MaterialCost
                     For Each tmpNode2 As XmlNode In tmpNode.ChildNodes
                         ' The guid in cell 2 identifies the row, which stays valid after rows are
                         ' reordered or deleted.
-                        If tmpNode2.Attributes.Item("guid").Value = selRow.Cells(2).Value Then SelectedNode = tmpNode2
+                        If tmpNode2.Attributes("guid").Value = selRow.Cells(2).Value Then SelectedNode = tmpNode2
                     Next
                     If SelectedNode IsNot Nothing Then
                         tmpNode.RemoveChild(SelectedNode)

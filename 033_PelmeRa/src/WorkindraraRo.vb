@@ -133,7 +133,7 @@ Public Class WorkindraraRo
 
         Dim groupOM As Primitives.GroupOM = DirectCast(db.ExtendedTag, Primitives.GroupOM)
 
-        For Each _item As Groups.PositionInformation In groupOM._position_information(False)
+        For Each _item As Groups.PositionInformation In _ways_of(groupOM)
 
             If _item._circuit IsNot Nothing Then
                 Dim _circuitOM As Primitives.CircuitOM = _item._circuit
@@ -813,7 +813,7 @@ Public Class WorkindraraRo
         Dim _extension_boards As New List(Of Primitives.StandardExtensionBoardOM)
         ' First pass over the busbar layout: protective devices and spares go to their busbar
         ' index and side. Extension boards are collected here and drawn after the main board.
-        For Each _item As Groups.PositionInformation In groupOM._position_information(False)
+        For Each _item As Groups.PositionInformation In _ways_of(groupOM)
             Dim _local_tree_node As ElectricalOMCommon.Tree.TreeNode
             'Get the _local_tree_node
             If _item._circuit IsNot Nothing Then
@@ -911,7 +911,7 @@ Public Class WorkindraraRo
                 End If
                 ' Second pass over the same layout: RCDs are installed at the busbar position of
                 ' their circuit.
-                For Each _item As Groups.PositionInformation In groupOM._position_information(False)
+                For Each _item As Groups.PositionInformation In _ways_of(groupOM)
                     Dim _local_tree_node As ElectricalOMCommon.Tree.TreeNode
                     'Get the _local_tree_node
                     If _item._circuit IsNot Nothing Then
@@ -1035,6 +1035,24 @@ Public Class WorkindraraRo
     End Function
 
     ''' <summary>
+    ''' The board's ways in order: the group's positions without the two after a three-phase
+    ''' circuit, which it covers. They hold no circuit, yet they are no spare way of their own.
+    ''' </summary>
+    Protected Function _ways_of(ByVal _group As Primitives.GroupOM) As List(Of Groups.PositionInformation)
+        Dim _ways As New List(Of Groups.PositionInformation)
+        Dim _covered As Integer = 0
+        For Each _item As Groups.PositionInformation In _group._position_information(False)
+            If _covered > 0 Then
+                _covered -= 1
+            Else
+                _ways.Add(_item)
+                If _item._circuit IsNot Nothing AndAlso _item._circuit.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then _covered = 2
+            End If
+        Next
+        Return _ways
+    End Function
+
+    ''' <summary>
     ''' Switchboard entries are resolved to the group's switchboard at _index. Other circuits are
     ''' returned unchanged. The return type is Object.
     ''' </summary>
@@ -1058,7 +1076,7 @@ Public Class WorkindraraRo
         Dim _node As ElectricalOMCommon.Tree.TreeNode = _panel_control._copy_any(_circuit.TreeNode, False)
         If _second_collection Is Nothing Then _second_collection = _node.Nodes
         _first_collection.Add(_node)
-        For Each _item As Groups.PositionInformation In _extension_board._position_information(False)
+        For Each _item As Groups.PositionInformation In _ways_of(_extension_board)
             If _item._circuit IsNot Nothing Then
                 _second_collection.Add(_panel_control._copy_any(_obtain_circuit_standing(_item._circuit, _extension_board, _item._index).TreeNode, False))
             Else
@@ -1085,7 +1103,7 @@ Public Class WorkindraraRo
         Dim _second_collection As ElectricalOMCommon.Tree.ExtendedTreeNodeCollection = New ElectricalOMCommon.Tree.TreeNode().Nodes
 
         Dim _groupOM As Primitives.GroupOM = DirectCast(_db.ExtendedTag, Primitives.GroupOM)
-        Dim _list_of_all_circuits_position As List(Of Groups.PositionInformation) = _groupOM._position_information(False)
+        Dim _list_of_all_circuits_position As List(Of Groups.PositionInformation) = _ways_of(_groupOM)
         For Each _item As Groups.PositionInformation In _list_of_all_circuits_position
 
             Dim _circuit As Primitives.CircuitOM = _item._circuit

@@ -56,10 +56,12 @@ Public Class FrontViewTests
     End Function
 
     ''' <summary>
-    ''' The board front view: a distribution board fed from the switchboard, with two single-phase
-    ''' circuits and a three-phase one, opened in PanelForm as a host opens it; a template stored
-    ''' and chosen in the template form gets the board one occupant per circuit on its panel, in
-    ''' way order, three slots wide for the three-phase one, each on the front view's page.
+    ''' The board front view: a three-way three-phase distribution board fed from the switchboard,
+    ''' with a single-phase circuit, a three-phase one, another single-phase one and spare ways,
+    ''' opened in PanelForm as a host opens it; a template stored and chosen in the template form
+    ''' gets the board one occupant per circuit on its panel, in way order, three slots wide for
+    ''' the three-phase one, each on the front view's page. The two ways the three-phase circuit
+    ''' covers are no spare ways: they draw nothing.
     ''' </summary>
     <Fact>
     Sub BoardFrontViewHasAnOccupantPerCircuit()
@@ -71,10 +73,14 @@ Public Class FrontViewTests
                 SchematicJobTests.BuildNetwork(root, sb)
                 Dim id = root.DisableRedraw()
                 Dim board As New db With {.Text = "DB1", .isSwitchboard = False, .type = 3, .useCPD = False,
-                                          .useIncomerSC = False, .useIncomerEarth = False, .use_isolating_switch = False, ._ways_value = 0}
+                                          .useIncomerSC = False, .useIncomerEarth = False, .use_isolating_switch = False, ._ways_value = 3}
                 sb.Nodes.Add(board)
-                For Each ph In {1, 1, 3}
+                For Each ph In {1, 3, 1}
                     board.Nodes.Add(New element With {.Text = "C" & board.Nodes.Count + 1, .type = ph, .useCPD = True, .kind = If(ph = 3, MotorKind, ProgramData.LightingKind)})
+                Next
+                ' Its spare ways, one node per free module as the program adds them, in the modules' phase colours.
+                For m = 5 To 8
+                    board.Nodes.Add(New spare With {.type = 1, .Color = {Drawing.Color.Sienna, Drawing.Color.Black, Drawing.Color.Gray}(m Mod 3)})
                 Next
                 root.EnableRedraw(id, True)
                 Application.DoEvents()
@@ -146,7 +152,7 @@ Public Class FrontViewTests
                     watch.Dispose()
 
                     Assert.Empty(shown)
-                    Dim expected = {"StandardOccupant/1/True", "StandardOccupant/1/True", "ThreePhaseOccupant/3/True"}
+                    Dim expected = {"StandardOccupant/1/True", "ThreePhaseOccupant/3/True", "StandardOccupant/1/True"}
                     Assert.Equal(expected, built)
                     Assert.Equal(expected, rebuilt)
                 Finally

@@ -22,7 +22,7 @@ Namespace Groups
         Public MustOverride Function IndexOf(ByVal obj As T) As Int32
         Public MustOverride Sub InitializeFrom(ByVal cp As Groups.BasicContainer(Of T))
         Public MustOverride Sub Insert(ByVal idx As UInteger, ByVal obj As T)
-        Public MustOverride Property Item(idx As UInteger) As T
+        Default Public MustOverride Property Item(idx As UInteger) As T
         Public MustOverride ReadOnly Property Length() As UInteger
         Public MustOverride ReadOnly Property Modules() As T()
         Public MustOverride Sub NoQ(ByVal idx As UInt32)
