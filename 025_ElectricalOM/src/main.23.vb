@@ -36,10 +36,10 @@ Partial Public Class main
             Return
         End If
 
-        ' This walks up to the enclosing Page node and assumes one exists. A Nothing parent would
+        ' This walks up to the enclosing supply (its page's root) and assumes one exists. A Nothing parent would
         ' throw here.
         Dim pagenode As Tree.TreeNode = _MainForm.e_targetnode
-        While pagenode.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.Page
+        While pagenode.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.Supply
             pagenode = pagenode.Parent
         End While
         Dim p_tab_tree As Control = CType(_MainForm.e_targetnode, TreeNode).TreeView

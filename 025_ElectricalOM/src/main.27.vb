@@ -100,7 +100,7 @@ Partial Public Class main
 
             'apply boiler plate
 
-            If Functions._MainForm.e_targetnode.TreeNodeType = TreeNode.EnumTreeNodeType.Device Or Functions._MainForm.e_targetnode.TreeNodeType = TreeNode.EnumTreeNodeType.NotDefined Then
+            If Functions._MainForm.e_targetnode.TreeNodeType = TreeNode.EnumTreeNodeType.Spare Or Functions._MainForm.e_targetnode.TreeNodeType = TreeNode.EnumTreeNodeType.NotDefined Then
                 'exit if was device node was  target ( swapping in between devices)
                 Exit Sub
             End If

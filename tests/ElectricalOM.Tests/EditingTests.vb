@@ -297,4 +297,146 @@ Public Class EditingTests
             End Sub)
     End Sub
 
+    ''' <summary>A plain figure under the name of an installed symbol the plain library lacks (the PFC symbol of kind 999).</summary>
+    Private Shared Sub AddSymbol(doc As MiviTro.Professional.vdObjects.vdDocument, name As String)
+        If doc.Blocks.FindName(name) IsNot Nothing Then Return
+        Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, name)
+        b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
+        doc.Blocks.AddItem(b)
+        b.Update()
+    End Sub
+
+    ''' <summary>PF correction on a three-phase board: a three-phase PFC circuit takes the first free L1 way (the third way: the single-phase circuit holds the second's L1) and its two followers, with its figure.</summary>
+    <Fact>
+    Public Sub PfCorrectionTakesThreeFreeWaysOfTheBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                AddSymbol(project._schematics_control.ActiveDoc, "PFC")
+                project.TreeView1.SelectedNode = board
+                Click(project, "ΠυκνωτήςToolStripMenuItem_Click", "PFCorrectionToolStripMenuItem", texts)
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+
+                Dim pfc = Assert.IsType(Of element)(board.Nodes(4))
+                Assert.Equal("[3.L1,L2,L3] PFC", pfc.Text)
+                Assert.Equal("999", pfc.kind)
+                Assert.Equal(3, pfc.type)
+                Assert.Equal("Power Factor Correction", pfc.kind_description)
+                Assert.NotNull(pfc.ExtendedTag)
+                Assert.Same(pfc, project.TreeView1.SelectedNode)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The started program's main window is the form's default instance (the application's
+    ''' OnCreateMainForm makes My.Forms.mainform the main form), which the swap reads the dragged
+    ''' nodes from: the window the tests open takes that place.
+    ''' </summary>
+    Private Shared Sub AsStarted(window As Form)
+        Dim forms = ProgramType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(Nothing)
+        SetMember(forms, "m_mainform", window)
+    End Sub
+
+    ''' <summary>Swap (the menu a drop shows): two single-phase circuits of a board change ways.</summary>
+    <Fact>
+    Public Sub SwapExchangesTheWaysOfTwoCircuits()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                project.TreeView1.SelectedNode = board
+                Click(project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
+                Dim other = Assert.IsType(Of element)(board.Nodes(2))
+                Dim window = project.MdiParent
+                AsStarted(window)
+                SetMember(window, "e_dropnode", net.SinglePhase)
+                SetMember(window, "e_targetnode", other)
+                ' The drop shows the drag menu, with Swap offered for two circuits of one kind.
+                Invoke(project, "TreeView1_DragDrop", project.TreeView1, New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
+                Dim menu = CType(Member(project, "ContextMenuStrip2"), ContextMenuStrip)
+                Assert.True(CType(Member(project, "SwapToolStripMenuItem"), ToolStripItem).Enabled)
+                menu.Close()
+                Click(project, "SwapToolStripMenuItem_Click", "SwapToolStripMenuItem", texts)
+                Assert.True(texts.Count = 0, String.Join(vbLf, texts))
+
+                Assert.Same(other, board.Nodes(1))
+                Assert.Same(net.SinglePhase, board.Nodes(2))
+                Assert.NotNull(other.ExtendedTag)
+                Assert.NotNull(net.SinglePhase.ExtendedTag)
+            End Sub)
+    End Sub
+
+    ''' <summary>Copy with two circuits selected in the tree, paste on a free L1 way: both circuits come in, one after the other.</summary>
+    <Fact>
+    Public Sub MultiPasteBringsEveryCopiedCircuit()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                CType(Member(project, "MultiSelectionsToolStripMenuItem"), ToolStripMenuItem).Checked = True
+                project.TreeView1.SelectedNode = net.ThreePhase
+                project.TreeView1.SelectedNodes = New ArrayList From {net.ThreePhase, net.SinglePhase}
+                Click(project, "CopyToolStripMenuItem_Click", "CopyToolStripMenuItem", texts)
+                project.TreeView1.SelectedNode = board.Nodes(4)
+                Click(project, "PasteToolStripMenuItem_Click", "PasteToolStripMenuItem", texts)
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+
+                Dim circuits = board.Nodes.Cast(Of Object)().Where(Function(n) Not TypeOf n Is spare).Cast(Of element)().ToList()
+                Assert.Equal(4, circuits.Count)
+                Assert.Equal({3, 1, 3, 1}, circuits.Select(Function(c) CInt(c.type)))
+                Assert.Same(circuits(3), board.Nodes(5))
+                Assert.DoesNotContain(circuits(2), {net.ThreePhase, net.SinglePhase})
+                Assert.All(circuits, Sub(c) Assert.NotNull(c.ExtendedTag))
+            End Sub)
+    End Sub
+
+    ''' <summary>Surge protection on a three-phase board: a three-pole SPD takes the first free L1 way and its two followers, with its figure.</summary>
+    <Fact>
+    Public Sub SpdTakesThreeFreeWaysOfTheBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                project.TreeView1.SelectedNode = board
+                Click(project, "ToolStripMenuItemSPD_Click", "ToolStripMenuItemSPD", texts)
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+
+                Dim spd = Assert.IsType(Of element)(board.Nodes(4))
+                Assert.True(spd.SPD)
+                Assert.Equal(3, spd.type)
+                Assert.Equal("BC40D7A6C18FFDDFAF07902E", spd._PDSCId)
+                Assert.NotNull(spd.ExtendedTag)
+            End Sub)
+    End Sub
+
+    ''' <summary>A three-phase extension board on a board: it takes three free ways, with its RCCB incomer and its figure.</summary>
+    <Fact>
+    Public Sub ExtensionBoardTakesThreeFreeWaysOfTheBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                project.TreeView1.SelectedNode = board
+                Click(project, "PhNToolStripMenuItem_Click", "EM3PhNToolStripMenuItem", texts)
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+
+                Dim ext = Assert.IsType(Of db)(board.Nodes(4))
+                Assert.Equal("[3.L1,L2,L3] DB EXT", ext.Text)
+                Assert.Equal(3, ext.type)
+                Assert.Equal("ECAD3FECE84C455621CB6AC7", ext._RCDIncomerId)
+                Assert.IsAssignableFrom(Of PelmeRa.Primitives.ExtensionBoardOM)(ext.ExtendedTag)
+            End Sub)
+    End Sub
+
 End Class

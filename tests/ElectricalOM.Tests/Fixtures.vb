@@ -136,8 +136,9 @@ Friend Module Registered
     ''' data folder as the device editor publishes it (PublishDevs.jv: index "_g", manufacturer, type
     ''' and family files), once a run. A generic family of type C MCBs: the 6 A device carries the id
     ''' every new board and circuit names, the 63 A and 50 A ones the ids of a new supply's incomer and
-    ''' HV devices, and a single-phase manufacturer the 10 A one a single-phase supply names. Values
-    ''' made up, plausible for 10 kA type C MCBs.
+    ''' HV devices, and a single-phase manufacturer the 10 A one a single-phase supply names; a 32 A
+    ''' 30 mA RCCB (an extension board's incomer) and a 32 A SPD carry the ids those inserts name.
+    ''' Values made up, plausible for 10 kA type C MCBs.
     ''' </summary>
     Sub PublishDeviceLibrary()
         If _published Then Return
@@ -156,7 +157,15 @@ Friend Module Registered
                                   New XElement("Devices", {6.0, 10, 16, 20, 25, 32, 40, 50, 63}.Select(Function(r) device(ids(r), r))))
         Dim catalogue = New XElement("Manufactures",
                             New XElement("M", New XAttribute("Name", "Generic"), New XAttribute("Version", 1),
-                                New XElement("T", New XAttribute("Id", "TESTMCB"), New XAttribute("Name", "MCB"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.MCB)), family)),
+                                New XElement("T", New XAttribute("Id", "TESTMCB"), New XAttribute("Name", "MCB"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.MCB)), family),
+                                New XElement("T", New XAttribute("Id", "TESTRCCB"), New XAttribute("Name", "RCCB"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.RCCB)),
+                                    New XElement("F", New XAttribute("Id", "TESTRCCB30"), New XAttribute("Name", "RCCB 30mA Instant"), New XAttribute("Compliance", "EN 61008"),
+                                        New XAttribute("TrippingType", 0), New XAttribute("MCBCurveType", "C"), New XAttribute("RCD_IDn", 30),
+                                        New XElement("Devices", device("ECAD3FECE84C455621CB6AC7", 32)))),
+                                New XElement("T", New XAttribute("Id", "TESTSPD"), New XAttribute("Name", "SPD"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.Generic)),
+                                    New XElement("F", New XAttribute("Id", "TESTSPD2"), New XAttribute("Name", "SPD Type 2"), New XAttribute("Compliance", "EN 61643-11"),
+                                        New XAttribute("TrippingType", 0), New XAttribute("MCBCurveType", "C"),
+                                        New XElement("Devices", device("BC40D7A6C18FFDDFAF07902E", 32))))),
                             New XElement("M", New XAttribute("Name", "Generic single-phase"), New XAttribute("Version", 1),
                                 New XElement("T", New XAttribute("Id", "TESTMCB1P"), New XAttribute("Name", "MCB"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.MCB)),
                                     New XElement("F", New XAttribute("Id", "TESTMCBC1P"), New XAttribute("Name", "MCB Type C"), New XAttribute("Compliance", "EN 60898"),

@@ -160,6 +160,9 @@ Namespace Layouts
         End Function
         Public Overridable Sub _Add(ByVal where As Primitives.CircuitOM, ByVal idx As UInteger)
             Me._check_undo()
+            ' The ways container raises its add (a three-phase connection regrows the board) before
+            ' AddInternal joins the circuit to this group: the layout reads the circuit's group.
+            where.Group = Me
             MyBase.AddInternal(where, idx)
             If (Not Me.Copying) Then
                 where.Terminal(Nothing, 0)

@@ -775,6 +775,8 @@ Namespace VDFTypes
             If _insert IsNot Nothing Then
                 If _insert.BoundingBox.IsEmpty Then
                     _update()
+                    ' Update drops the cached box: it starts again.
+                    _box = New Box
                 End If
                 _box.AddBox(_insert.BoundingBox)
             End If
