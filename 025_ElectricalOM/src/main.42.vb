@@ -1393,6 +1393,9 @@ lb2:
                     ' Kind "1000" marks a spare, which is given zero impedance. Spares are counted
                     ' as final circuits only if they are SPDs.
                     lc.IsSpareLocal = (lc.kind = "1000")
+                    ' A circuit takes part while it is saved active on an active board, as fixDF sets it
+                    ' for a board with automatic diversity (spares and PFC keep theirs there too).
+                    If lc.TypeElement Is Nothing OrElse Not (lc.TypeElement.IsSpare OrElse lc.TypeElement.IsPFC) Then lc.IsActive = lc.IsActiveSaved AndAlso DB.IsActive
                     If lc.HideConductor OrElse lc.IsSpareLocal Then
                         lc.R1_1ph = 0
                         lc.X1_1ph = 0

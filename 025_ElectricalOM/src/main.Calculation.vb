@@ -236,6 +236,9 @@ Partial Public Class main
             element.IbNoHarmonics = element.Ib
         End If
 
+        ' The conductor's impedance for the size it has now.
+        If board Is Nothing Then _set_conductor_from_cable(element)
+
         ' Voltage drop of the cable, per line, as the maximum-length figure reads it back:
         ' Ib × (R1·cosφ·Ct + X1·sinφ) over the length factor, twice for a single-phase loop.
         Dim lf As Double = If(board Is Nothing, SetLengthFactor(element), element.LengthFactor)
@@ -302,6 +305,9 @@ Partial Public Class main
             element.upper_lim_zs = maxZs
             element.max_zs_for_report = maxZs
         End If
+
+        ' Fault levels at the end of the cable; a board's ways start from them.
+        _set_fault_levels(element, board, If(board Is Nothing AndAlso parentDb IsNot Nothing, parentDb.Cmin, element.Cmin), lf)
 
         If Not element.ExcludeFromChecks AndAlso element.IsActive Then
             If element.maxVoldDrop > 0 AndAlso Math.Abs(element.VD_TOTAL_Calcs) > element.maxVoldDrop Then
@@ -372,6 +378,81 @@ Partial Public Class main
         End If
 
         Return Warnings
+    End Function
+
+    ''' <summary>
+    ''' Prospective fault currents at the end of the element's cable, from the loops Part1 handed
+    ''' down to its origin plus its own conductors, as Part1 adds a board's cable for its ways:
+    ''' the maximum with the line conductor at 20 °C (once for a three-phase fault, out and back
+    ''' for a single-phase loop) and Cmax, the minimum with line and neutral at operating
+    ''' temperature, scaled by the length factor, and Cmin. A board also keeps its single-phase
+    ''' and phase-phase values, which its single-phase and phase-phase ways start from.
+    ''' </summary>
+    Private Shared Sub _set_fault_levels(element As element, board As db, cmin As Double, lf As Double)
+        Dim f As Double = element._FreqXMultiplier
+        Dim toCold As Double = 1 + (element.NORMAL_TEMP_S1 - 20) * element.cable_element_temp_factor
+        Dim r1 As Double = If(board IsNot Nothing, board.eff_R1, element.R1)
+        Dim x1 As Double = If(board IsNot Nothing, board.eff_X1, element.X1)
+        If element.HideConductor OrElse element.IsSpareLocal Then r1 = 0 : x1 = 0
+        Dim r1ph As Double = If(element.R1_1ph > 0, element.R1_1ph, r1)
+        Dim x1ph As Double = If(element.X1_1ph > 0, element.X1_1ph, x1)
+        Dim rn As Double = If(element.HasArmourN OrElse element.HasBusbarN(), element.RN, r1)
+        Dim xn As Double = If(element.HasArmourN OrElse element.HasBusbarN(), element.XN, x1)
+        Dim u0 As Double = If(element.type = 3, element.VoltsThreePhase / Math.Sqrt(3), element.VoltsPhase)
+        Dim n As Integer = If(element.type = 3, 1, 2)
+        element.maxIsc = _fault(element.Cmax * u0, element.Re_circuit_max + n * r1 / toCold, element.Xe_circuit_max + n * x1, f)
+        element.maxIscNonLimited = element.maxIsc
+        element.minIsc = _fault(cmin * u0, element.Re_circuit_min + (r1 + rn) * lf, element.Xe_circuit_min + (x1 + xn) * lf, f)
+        ' The earth fault current at the end of the cable, through the loop impedance Zs found above.
+        element.Ief = If(element.ZsOnEarthFault > 0, cmin * element.VoltsEarth / element.ZsOnEarthFault, 0)
+        If board Is Nothing Then Exit Sub
+        board.MaxIsc1Ph = _fault(board.Cmax * board.VoltsPhase, board.Re_circuit_1ph_max + 2 * r1ph / toCold, board.Xe_circuit_1ph_max + 2 * x1ph, f)
+        board.MaxIscPhPh = _fault(board.Cmax * board.VoltsThreePhase, board.Re_circuit_phph_max + 2 * r1ph / toCold, board.Xe_circuit_phph_max + 2 * x1ph, f)
+        board.MinIsc1Ph = _fault(cmin * board.VoltsPhase, board.Re_circuit_1ph_min + 2 * r1ph * lf, board.Xe_circuit_1ph_min + 2 * x1ph * lf, f)
+        board.MinIscPhPh = _fault(cmin * board.VoltsThreePhase, board.Re_circuit_phph_min + 2 * r1ph * lf, board.Xe_circuit_phph_min + 2 * x1ph * lf, f)
+        board.maxIscNonLimited1Ph = board.MaxIsc1Ph
+        board.maxIscNonLimitedPhPh = board.MaxIscPhPh
+        board.minIscNonLimited1Ph = board.MinIsc1Ph
+        board.minIscNonLimitedPhPh = board.MinIscPhPh
+    End Sub
+
+    ''' <summary>
+    ''' The line conductor's R1 and X1 and its tabulated current for its size, from its cable's
+    ''' voltage-drop and current tables as the cable selection works them out: the table value ×
+    ''' length over 2000 for a single-phase loop, over 1000·√3 for three phases, shared by the
+    ''' parallel runs. The row is the cable's table key for the circuit's method. A cable whose
+    ''' tables the program lacks keeps the values it has.
+    ''' </summary>
+    Private Shared Sub _set_conductor_from_cable(element As element)
+        If element.HideConductor OrElse element.IsSpareLocal OrElse element.s1 <= 0 Then Exit Sub
+        Dim cable As Hashtable = Nothing
+        For Each c As Object In ElectricalOMCommon.Electrical2OMeditionFunctions.cables.Values
+            If TypeOf c Is Hashtable AndAlso CStr(CType(c, Hashtable)("code")) = element.cable_code Then cable = CType(c, Hashtable) : Exit For
+        Next
+        If cable Is Nothing OrElse cable("table_V") Is Nothing OrElse TypeOf cable("methods") IsNot String() Then Exit Sub
+        Dim methodCodes As String() = CType(cable("methods"), String())
+        Dim index As Integer = Array.IndexOf(methodCodes, element._MethodCode)
+        If index < 0 Then index = Array.IndexOf(methodCodes, element.install_method_code)
+        Dim keys As String() = TryCast(cable(If(element.type = 3, "methods_table", "methods_table1ph")), String())
+        Dim key As String = If(keys IsNot Nothing AndAlso index >= 0 AndAlso index < keys.Length, keys(index), element.install_method_code) & "/" & element.s1
+        ' Boards are calculated on several threads; a table is loaded into the shared cache once.
+        Dim tv, ta As Hashtable
+        SyncLock ElectricalOMCommon.Electrical2OMeditionFunctions.tables
+            tv = load_data_tables.getTableOfCable(CStr(cable("table_V")))
+            ta = If(cable("table_A") Is Nothing, Nothing, load_data_tables.getTableOfCable(CStr(cable("table_A"))))
+        End SyncLock
+        If tv Is Nothing OrElse Not tv.ContainsKey(key) Then Exit Sub
+        Dim row As IList = CType(tv(key), IList)
+        Dim div As Double = If(element.type = 3, 1000 * Math.Sqrt(3), 2000) * Math.Max(1, element.ParallelCables)
+        element.R1 = CDbl(row(0)) * element.length / div
+        element.X1 = If(row.Count > 1, CDbl(row(1)), 0) * element.length / div
+        If ta IsNot Nothing AndAlso ta.ContainsKey(key) AndAlso IsNumeric(ta(key)) Then element.it = CDbl(ta(key))
+    End Sub
+
+    ''' <summary>V / |R + jX·f|; 0 where the loop has no impedance.</summary>
+    Private Shared Function _fault(v As Double, r As Double, x As Double, f As Double) As Double
+        Dim z As Double = Math.Sqrt(r * r + (x * f) ^ 2)
+        Return If(z > 0, v / z, 0)
     End Function
 
     Private Sub _add_warning(Warnings As Hashtable, element As element, comment As String, commendation As String, type As String, category As EnumWarningCategories)

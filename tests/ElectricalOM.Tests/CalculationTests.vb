@@ -173,6 +173,34 @@ Public Class CalculationTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Fault levels after the recalculation: each circuit starts from its board's fault level at
+    ''' the end of the board's cable (the single-phase circuit from the board's single-phase one)
+    ''' and ends below it after its own cable; the board's is below the supply's at its origin.
+    ''' </summary>
+    <Fact>
+    Public Sub CircuitFaultLevelIsPositiveAndBelowItsBoards()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim board = CType(net.SinglePhase.Parent, db)
+                texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+
+                Assert.True(board.maxIsc > 0 AndAlso board.maxIsc < board.NonLimitedIscMaxStartingPoint)
+                Assert.Equal(board.maxIsc, net.ThreePhase.NonLimitedIscMaxStartingPoint)
+                Assert.Equal(board.MaxIsc1Ph, net.SinglePhase.NonLimitedIscMaxStartingPoint)
+                For Each circuit In {net.ThreePhase, net.SinglePhase}
+                    Assert.True(circuit.maxIsc > 0 AndAlso circuit.maxIsc < circuit.NonLimitedIscMaxStartingPoint)
+                    Assert.True(circuit.maxIsc < board.maxIsc)
+                    Assert.True(circuit.minIsc > 0 AndAlso circuit.minIsc < circuit.maxIsc)
+                    Assert.True(circuit.Ief > 0)
+                    Assert.Equal(Math.Round(circuit.maxIsc / 1000, 2) & " kA", circuit.MaxPhaseFaultProperty)
+                Next
+            End Sub)
+    End Sub
+
     ''' <summary>Another device of the library on the element, as the program sets one (its rating, then its curve).</summary>
     Private Shared Sub SetDevice(el As element, id As String)
         el.PDSCID = id

@@ -66,8 +66,8 @@ Public Class DetailsTests
 
     ''' <summary>
     ''' An operating scenario made in its dialog with the three-phase circuit switched off: applying it
-    ''' switches the circuit off and recalculates, and a board that takes its circuits' diversity
-    ''' automatically then carries the single-phase circuit's current alone.
+    ''' switches the circuit off and recalculates, and the board then carries the single-phase
+    ''' circuit's current alone.
     ''' </summary>
     <Fact>
     Public Sub AppliedOperatingScenarioSwitchesTheCircuitOffForTheCalculation()
@@ -77,7 +77,7 @@ Public Class DetailsTests
                 Dim net = BuildNetwork(texts)
                 Dim project = net.Project
                 Dim board = CType(net.SinglePhase.Parent, db)
-                board.AutoDiversityOnSubCircuits = True
+                Assert.False(board.AutoDiversityOnSubCircuits)
                 project.TreeView1.SelectedNode = net.Supply
                 Dim listed As New List(Of String)
                 texts.AddRange(Accepting(Of Global.ElectricalOM.ActiveScenarios)(
@@ -238,6 +238,48 @@ Public Class DetailsTests
                 open(False)
                 Assert.Equal({"N/A", "4"}, shown)
                 Assert.Empty(texts)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A larger conductor applied from the minimum sizes dialog is recalculated with: its R1 and
+    ''' tabulated current are those of its cable's tables for the new size, and the circuit's
+    ''' voltage drop falls with them.
+    ''' </summary>
+    <Fact>
+    Public Sub RaisedConductorSizeLowersTheVoltageDrop()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim circuit = net.SinglePhase
+                IO.File.Delete(IO.Path.Combine(Functions.DataDirectory(), "MinCableSizes.dat"))
+                ' A cable of the catalogue with its tables, as the cable selection leaves it, at 1.5 mm².
+                circuit.cable_code = "FG7R/S/Cu"
+                circuit._MethodCode = "A1_16"
+                circuit.s1 = 1.5
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                Assert.Equal(33.92 * circuit.length / 2000, circuit.R1, 9)
+                Dim vd = circuit.VD_L1_CIRCUIT_REPORT
+                Assert.True(vd > 0)
+
+                texts.AddRange(Accepting(Of Global.ElectricalOM.MinCableSizes)(
+                    Sub() Invoke(project, "ΕλάχιστεςΔιατομέςΑγωγώνToolStripMenuItem_Click", Member(project, "ΕλάχιστεςΔιατομέςΑγωγώνToolStripMenuItem"), EventArgs.Empty),
+                    Sub(f)
+                        Dim grid = Ctl(Of DataGridView)(f, "DataGridView1")
+                        grid.ClearSelection()
+                        grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(6).Value) = "25").Selected = True
+                        Dim copper = Ctl(Of ComboBox)(f, "ComboBox1")
+                        copper.SelectedIndex = copper.Items.IndexOf(4)
+                        Ctl(Of Button)(f, "Button1").PerformClick()
+                        f.BeginInvoke(New Action(Sub() Ctl(Of Button)(f, "OK_Button").PerformClick()))
+                    End Sub))
+                Assert.Empty(texts)
+                Assert.Equal(4, circuit.s1)
+                Assert.Equal(12.62 * circuit.length / 2000, circuit.R1, 9)
+                Assert.Equal(45, circuit.it)
+                Assert.Equal(vd * 12.62 / 33.92, circuit.VD_L1_CIRCUIT_REPORT, 6)
             End Sub)
     End Sub
 
