@@ -425,17 +425,17 @@ Partial Public Class main
     ''' </summary>
     Private Shared Sub _set_conductor_from_cable(element As element)
         If element.HideConductor OrElse element.IsSpareLocal OrElse element.s1 <= 0 Then Exit Sub
-        Dim cable As Hashtable = Nothing
-        For Each c As Object In ElectricalOMCommon.Electrical2OMeditionFunctions.cables.Values
-            If TypeOf c Is Hashtable AndAlso CStr(CType(c, Hashtable)("code")) = element.cable_code Then cable = CType(c, Hashtable) : Exit For
-        Next
+        ' Boards are calculated on several threads; the cable and its tables go through shared caches.
+        Dim cable As Hashtable
+        SyncLock ElectricalOMCommon.Electrical2OMeditionFunctions.tables
+            cable = ElectricalOMCommon.Electrical2OMeditionFunctions.getCable(element.cable_code)
+        End SyncLock
         If cable Is Nothing OrElse cable("table_V") Is Nothing OrElse TypeOf cable("methods") IsNot String() Then Exit Sub
         Dim methodCodes As String() = CType(cable("methods"), String())
         Dim index As Integer = Array.IndexOf(methodCodes, element._MethodCode)
         If index < 0 Then index = Array.IndexOf(methodCodes, element.install_method_code)
         Dim keys As String() = TryCast(cable(If(element.type = 3, "methods_table", "methods_table1ph")), String())
         Dim key As String = If(keys IsNot Nothing AndAlso index >= 0 AndAlso index < keys.Length, keys(index), element.install_method_code) & "/" & element.s1
-        ' Boards are calculated on several threads; a table is loaded into the shared cache once.
         Dim tv, ta As Hashtable
         SyncLock ElectricalOMCommon.Electrical2OMeditionFunctions.tables
             tv = load_data_tables.getTableOfCable(CStr(cable("table_V")))

@@ -242,15 +242,20 @@ Partial Public Class mainform
     ''' HelpAddress (a folder or a web address), else the program's own Help folder.
     ''' </summary>
     Private Function _help_address(page As String) As String
-        Dim base As String = Nothing
+        Dim base As String = _settings_value("HelpAddress")
+        If String.IsNullOrEmpty(base) Then base = IO.Path.Combine(Application.StartupPath, "Help")
+        Return base.TrimEnd("/"c, "\"c) & "/" & page
+    End Function
+
+    ''' <summary>A value under the program's Settings key; Nothing when it isn't there.</summary>
+    Private Function _settings_value(name As String) As String
         Try
             Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Functions.regPathToMyApp & "\Settings")
-                If key IsNot Nothing Then base = CStr(key.GetValue("HelpAddress", Nothing))
+                If key IsNot Nothing Then Return CStr(key.GetValue(name, Nothing))
             End Using
         Catch ex As Exception
         End Try
-        If String.IsNullOrEmpty(base) Then base = IO.Path.Combine(Application.StartupPath, "Help")
-        Return base.TrimEnd("/"c, "\"c) & "/" & page
+        Return Nothing
     End Function
 
     Private Sub ΕγχειριδιοΧρήσηςToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ΕγχειριδιοΧρήσηςToolStripMenuItem.Click
@@ -299,13 +304,7 @@ Partial Public Class mainform
 
     ''' <summary>Support, web site: the Settings value WebSiteAddress, else where the help files are.</summary>
     Private Sub GARVAVIKWebSiteToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles GARVAVIKWebSiteToolStripMenuItem1.Click
-        Dim address As String = Nothing
-        Try
-            Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Functions.regPathToMyApp & "\Settings")
-                If key IsNot Nothing Then address = CStr(key.GetValue("WebSiteAddress", Nothing))
-            End Using
-        Catch ex As Exception
-        End Try
+        Dim address As String = _settings_value("WebSiteAddress")
         ElectricalOMCommon.Functions.OpenFileWebSiteProccess(If(String.IsNullOrEmpty(address), _help_address(""), address))
     End Sub
 

@@ -81,7 +81,7 @@ Friend Class ReplaceFigureUndoAction
     Protected Sub _create_copy_from_circuit(_circuit As CircuitOM)
 
         ' The cloned graphic is flagged Deleted because it is held only as a snapshot.
-        _graphic = _circuit.Internal._clone()
+        _graphic = _circuit.Internal.Clone()
         _graphic.Deleted = True
 
     End Sub
@@ -144,7 +144,7 @@ Friend Class ReplaceLeveledFigureUndoAction
 
     Protected Sub _create_copy_from_circuit(_circuit As CircuitOM)
 
-        _graphic = _circuit.Internal._clone()
+        _graphic = _circuit.Internal.Clone()
         _graphic.Deleted = True
 
         ' Levels are cloned with the graphic so both are restored together; each clone is flagged
