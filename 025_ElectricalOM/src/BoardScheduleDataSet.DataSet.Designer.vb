@@ -128,6 +128,10 @@ Partial Public Class BoardScheduleDataSet
         Me.tableTopFrame = New TopFrameDataTable()
         MyBase.Tables.Add(Me.tableTopFrame)
 
+        ' A board's ways and feeders, as the row classes and the schedule's detail band (DB.DB_ELEMENT) reach them.
+        Me.Relations.Add(New Global.System.Data.DataRelation("DB_ELEMENT", New Global.System.Data.DataColumn() {Me.tableDB.keyColumn}, New Global.System.Data.DataColumn() {Me.tableELEMENT.DBKeyColumn}, False))
+        Me.Relations.Add(New Global.System.Data.DataRelation("DB_DB_Feeders", New Global.System.Data.DataColumn() {Me.tableDB.keyColumn}, New Global.System.Data.DataColumn() {Me.tableDB_Feeders.DBKeyColumn}, False))
+
     End Sub
 
 

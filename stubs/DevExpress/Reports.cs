@@ -589,7 +589,20 @@ namespace DevExpress.XtraReports.UI
         public XtraReportBase() { Bands = new BandCollection(this); }
         public BandCollection Bands { get; }
         internal override IEnumerable<XRControl> Children => Bands.Concat(Controls);
-        public object DataSource { get; set; }
+        object dataSource;
+        /// <summary>A nested detail report bound to the same data source as this one follows it when it is replaced.</summary>
+        public object DataSource
+        {
+            get => dataSource;
+            set
+            {
+                var old = dataSource;
+                dataSource = value;
+                if (old != null && !ReferenceEquals(old, value))
+                    foreach (var b in Bands.OfType<XtraReportBase>())
+                        if (ReferenceEquals(b.DataSource, old)) b.DataSource = value;
+            }
+        }
         public string DataMember { get; set; } = "";
         public object DataAdapter { get; set; }
         public string FilterString { get; set; }

@@ -1,0 +1,111 @@
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>The reports tab's jobs on a project with a supply, its main board and two final circuits, behind the licence check.</summary>
+Public Class ReportJobTests
+
+    Public Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        PublishDeviceLibrary()
+        WriteCircuitTypes()
+    End Sub
+
+    ''' <summary>
+    ''' Export Pdf per report with every report of the tab ticked in its wizard: each report with
+    ''' something to print is saved as a PDF of its own behind the tab's cover and contents; those
+    ''' that print the board's ways name the board and both circuits.
+    ''' </summary>
+    <Fact>
+    Public Sub PdfPerReportExportsEveryReportOfTheTab()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim rv = net.Project.Reportview1
+                ' The state a passed licence check leaves: export is refused in demo.
+                SetLicence("Licensed")
+                ' The default single-core PVC cable the circuits take is not in the sources' cable
+                ' catalogue (the analytical calculations read its entry): the entry as the catalogue holds it.
+                Dim addedCable = Electrical2OMeditionFunctions.getCable("PVC70/S/Cu") Is Nothing
+                If addedCable Then
+                    Electrical2OMeditionFunctions.CableCodes("PVC70/S/Cu") = New Hashtable From {{"code", "PVC70/S/Cu"}, {"description" & lang, "Single core PVC insulated, 70°C"}, {"element", "Cu"}}
+                End If
+                Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-reports-" & Guid.NewGuid().ToString("N"))).FullName
+                Dim reports = CType(Member(rv, "TreeView1"), TreeView).Nodes.Count - 2
+                Try
+                    Dim button = CType(Member(rv, "ToolStrip1"), ToolStrip).Items("ToolStripButtonExportPdfPerReport")
+                    texts.AddRange(Answering(Of Form)(Sub() button.PerformClick(),
+                        Sub(wizard)
+                            ' All reports, the folder, then through the pages to Finish.
+                            CType(Member(wizard, "ButtonAll"), Button).PerformClick()
+                            CType(Member(wizard, "FolderEdit"), Control).Text = folder
+                            Dim buttons = Descendants(CType(Member(wizard, "WizardControl1"), Control)).OfType(Of Button)().ToList()
+                            For i = 1 To 3
+                                buttons.First(Function(b) b.Text = "Next >").PerformClick()
+                            Next
+                            buttons.First(Function(b) b.Text = "Finish").PerformClick()
+                        End Sub))
+                Finally
+                    If addedCable Then Electrical2OMeditionFunctions.CableCodes.Remove("PVC70/S/Cu")
+                End Try
+                Dim message = texts.Single(Function(t) t.Contains(" PDF file(s) saved in "))
+                Assert.DoesNotContain("Not saved", message)
+                Dim files = IO.Directory.GetFiles(folder, "*.pdf").ToDictionary(Function(f) IO.Path.GetFileNameWithoutExtension(f))
+                Assert.StartsWith("Message: " & files.Count & " PDF file(s) saved in " & folder, message)
+                ' The reports with nothing to print in this project (no such equipment, documents or curves).
+                Dim empty = message.Split({vbCrLf}, StringSplitOptions.None).SkipWhile(Function(l) l <> "Nothing to print, no file made:").Skip(1).TakeWhile(Function(l) l.Length > 0).ToList()
+                Assert.Equal(reports, files.Count + empty.Count)
+                Assert.Contains("Extra documents", empty)
+                Assert.Contains("Power factor correction", empty)
+
+                ' Each file: the cover, the contents with the report's own chapter, then its pages.
+                For Each f In files
+                    Assert.Equal("%PDF", IO.File.ReadAllText(f.Value).Substring(0, 4))
+                    Assert.Matches("Pages:\s+([3-9]|\d\d+)\b", Run("pdfinfo", """" & f.Value & """"))
+                    Assert.Contains("Project title...", PdfText(f.Value, 1, 1))
+                    Assert.Matches("1\.\s+" & Text.RegularExpressions.Regex.Escape(f.Key.Replace("_", "/").Replace("  ", " ")), PdfText(f.Value, 2, 2))
+                Next
+                For Each name In {"Circuits schedule", "Circuits schedule with incomers", "Circuits schedule (simple)", "Circuits schedule (simple #2)",
+                                  "Short circuit evaluation", "Conductor energy losses", "Consumption kWh_year",
+                                  "Cables schedule", "Cables schedule (#2)", "Cables schedule with volt drop", "Cables schedule with protective device settings",
+                                  "Selectivity study results", "Selectivity  study analysis", "Selectivity study analysis (Overcurrent)"}
+                    Dim body = PdfText(files(name), 3, 0)
+                    For Each circuit In {"DB1", "FC1", "FC2"}
+                        Assert.True(body.Contains(circuit), name & " lacks " & circuit & ":" & vbLf & body)
+                    Next
+                Next
+                Assert.Matches("Description\s+Supply", PdfText(files("Main supply"), 3, 0))
+            End Sub)
+    End Sub
+
+    Private Shared Iterator Function Descendants(c As Control) As IEnumerable(Of Control)
+        For Each x As Control In c.Controls
+            Yield x
+            For Each y In Descendants(x)
+                Yield y
+            Next
+        Next
+    End Function
+
+    ''' <summary>Sets the licence method the licence check leaves (Licensed after an activation).</summary>
+    Private Shared Sub SetLicence(method As String)
+        Dim field = ProgramType("InitVariables").GetField("LicenseMethodRunning", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
+        field.SetValue(Nothing, [Enum].Parse(field.FieldType, method))
+    End Sub
+
+    ''' <summary>The text of the pages first to last (0: to the end).</summary>
+    Private Shared Function PdfText(file As String, first As Integer, last As Integer) As String
+        Return Run("pdftotext", "-f " & first & If(last > 0, " -l " & last, "") & " -layout """ & file & """ -")
+    End Function
+
+    Private Shared Function Run(tool As String, args As String) As String
+        Dim info As New ProcessStartInfo(tool, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        Using p = Process.Start(info)
+            Dim text = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return text
+        End Using
+    End Function
+
+End Class
