@@ -85,14 +85,14 @@ Public Class ReportTests
                 Assert.True(file IsNot Nothing AndAlso IO.File.Exists(file), String.Join(vbLf, texts))
                 Assert.True(CBool(Member(rv, "reportOK")))
 
-                ' One page a report, in the order of the tab's tree: cover, contents, the supply, the main board's circuits.
-                Assert.Matches("Pages:\s+4\b", Run("pdfinfo", """" & Local(file) & """"))
+                ' In the order of the tab's tree: cover, contents, the supply, the main board's circuits (its twelve ways over two pages).
+                Assert.Matches("Pages:\s+5\b", Run("pdfinfo", """" & Local(file) & """"))
                 Assert.Contains("Project title...", PdfText(file, 1))
                 Dim contents = PdfText(file, 2)
                 Assert.Matches("1\. Main supply\s+1\.1\. Supply \.+\s+1\b", contents)
                 Assert.Matches("2\. Circuits schedule\s+2\.1\. DB1 \.+\s+2\b", contents)
                 Assert.Contains("Supply details", PdfText(file, 3))
-                Dim schedule = PdfText(file, 4)
+                Dim schedule = PdfText(file, 4) & PdfText(file, 5)
                 Assert.Contains("Circuits schedule report : DB1", schedule)
                 Assert.Contains("MCB C 3P/6A/10kA", schedule)
             End Sub)
