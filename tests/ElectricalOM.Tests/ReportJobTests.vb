@@ -79,6 +79,44 @@ Public Class ReportJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Print warnings (the warnings list's print button): the print dialog lists the shown warnings,
+    ''' numbered from 1, with their element, type and text, under the type and count. Printing itself
+    ''' needs a printer, which Mono here does not have.
+    ''' </summary>
+    <Fact>
+    Public Sub PrintWarningsListsTheShownWarnings()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim board = net.Supply.MainDb
+                ' A board switched off is a simple warning of the calculation.
+                board.IsActiveSaved = False
+                ' The rows show the tree's image of the element: blank ones of the list's size stand in for the missing resources.
+                Dim images = CType(Member(project, "ImageList2"), ImageList)
+                While images.Images.Count <= board.ImageIndex
+                    images.Images.Add(New Bitmap(images.ImageSize.Width, images.ImageSize.Height))
+                End While
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                Dim combo = CType(Member(project, "ToolStripComboBoxWarningsType"), ToolStripComboBox)
+                combo.SelectedIndex = combo.Items.IndexOf("Simple")
+                Dim rows As List(Of String) = Nothing
+                Dim title As String = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() Invoke(project, "ToolStripButtonPrintWarnings_Click_1", Member(project, "ToolStripButtonPrintWarnings"), EventArgs.Empty),
+                    Sub(dialog)
+                        rows = CType(Member(dialog, "DataGridView1"), DataGridView).Rows.Cast(Of DataGridViewRow)().
+                            Select(Function(r) String.Join(" | ", {0, 2, 3, 4}.Select(Function(i) CStr(r.Cells(i).Value)))).ToList()
+                        title = CType(Member(dialog, "Label1"), Label).Text
+                        dialog.Close()
+                    End Sub))
+                Assert.Equal("Warnings (Simple) : 1", title)
+                Dim row = Assert.Single(rows)
+                Assert.StartsWith("1 | " & net.Supply.Text & " -> " & board.DescriptionForUkForms & " | Simple | The circuit '" & board.DescriptionForUkForms & "' is not active.", row)
+            End Sub)
+    End Sub
+
     Private Shared Iterator Function Descendants(c As Control) As IEnumerable(Of Control)
         For Each x As Control In c.Controls
             Yield x
