@@ -1,0 +1,175 @@
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>The main window's own items (closing, window layout, memory, maintenance, help) and the options dialog's jobs.</summary>
+Public Class MainWindowJobTests
+
+    Public Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        PublishDeviceLibrary()
+    End Sub
+
+    ''' <summary>The main window's menu item clicked: its handler called as the click reaches it; the boxes' texts.</summary>
+    Private Shared Function Click(window As Global.ElectricalOM.mainform, item As String, Optional handler As String = Nothing) As List(Of String)
+        Return Answering(Of Form)(Sub() Invoke(window, If(handler, item & "_Click"), Member(window, item), EventArgs.Empty), Nothing)
+    End Function
+
+    ''' <summary>The main window with two unchanged projects, the second one active.</summary>
+    Private Shared Function TwoProjects(texts As List(Of String)) As Global.ElectricalOM.main()
+        Dim first As Global.ElectricalOM.main = Nothing
+        texts.AddRange(Answering(Of Form)(Sub() first = Registered.OpenProject(), Nothing))
+        Dim window = CType(first.MdiParent, Global.ElectricalOM.mainform)
+        texts.AddRange(Click(window, "NewFileToolStripMenuItem", "ShowNewForm"))
+        Dim second = window.MdiChildren.OfType(Of Global.ElectricalOM.main)().Single(Function(m) m IsNot first)
+        Assert.Same(second, window.ActiveMain)
+        For Each m In {first, second}
+            SetMember(m, "isSave", "")
+        Next
+        Return {first, second}
+    End Function
+
+    ' The tabs' menu, Close: the active project closes, the other stays.
+    <Fact>
+    Public Sub TabMenuCloseClosesTheActiveProjectOnly()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim projects = TwoProjects(texts)
+                Dim window = CType(projects(0).MdiParent, Global.ElectricalOM.mainform)
+                texts.AddRange(Click(window, "ΚλείσιμοToolStripMenuItem"))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                Assert.True(projects(1).IsDisposed)
+                Assert.Same(projects(0), Assert.Single(window.MdiChildren))
+            End Sub)
+    End Sub
+
+    ' File, Exit: a changed project asks to save; Cancel keeps everything open, an unchanged one lets the window close.
+    <Fact>
+    Public Sub ExitAsksForAChangedProjectAndClosesTheWindowOtherwise()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                SetMember(project, "isSave", "*")
+                Dim said = Click(window, "ExitToolStripMenuItem", "ExitToolsStripMenuItem_Click")
+                Assert.Contains(said, Function(t) t.StartsWith("ElectricalOM Project: Save changes?"))
+                Assert.False(window.IsDisposed)
+                Assert.False(project.IsDisposed)
+
+                SetMember(project, "isSave", "")
+                said = Click(window, "ExitToolStripMenuItem", "ExitToolsStripMenuItem_Click")
+                Assert.Empty(said)
+                Assert.True(CBool(Member(project, "ClosedCompleted")))
+                Assert.True(window.IsDisposed)
+            End Sub)
+    End Sub
+
+    ' Window, Tile vertical: the projects side by side, each half the width of the window's client area.
+    <Fact>
+    Public Sub TileVerticalPutsTheProjectsSideBySide()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim projects = TwoProjects(texts)
+                Dim window = CType(projects(0).MdiParent, Global.ElectricalOM.mainform)
+                window.Size = New Size(1200, 900)
+                texts.AddRange(Click(window, "TileVerticalToolStripMenuItem"))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                Dim area = window.Controls.OfType(Of MdiClient)().Single().ClientSize.Width
+                Assert.Equal(projects(0).Top, projects(1).Top)
+                Assert.InRange(Math.Abs(projects(0).Left - projects(1).Left), area \ 2 - 4, area \ 2 + 4)
+                Assert.All(projects, Sub(p) Assert.InRange(p.Width, area \ 2 - 4, area \ 2 + 4))
+            End Sub)
+    End Sub
+
+    ' Maintenance, Monitor memory: the active project's status bar shows the handle count while it is ticked;
+    ' Window, Clean memory refreshes the status bar.
+    <Fact>
+    Public Sub MonitorMemoryShowsTheHandleCountInTheStatusBar()
+        Ui.Run(
+            Sub()
+                Dim project As Global.ElectricalOM.main = Nothing
+                Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing)
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim status = CType(Member(project, "ToolStripStatusLabel1"), ToolStripLabel)
+                Dim item = CType(Member(window, "MonitorMemoryToolStripMenuItem"), ToolStripMenuItem)
+                Try
+                    item.PerformClick()
+                    Assert.Contains("*(Memory Handles: ", status.Text)
+                    status.Text = ""
+                    Click(window, "CleanMemoryToolStripMenuItem")
+                    Assert.Contains("*(Memory Handles: ", status.Text)
+                Finally
+                    item.PerformClick()
+                End Try
+                Assert.DoesNotContain("Memory Handles", status.Text)
+            End Sub)
+    End Sub
+
+    ''' <summary>The program's Settings key value HelpAddress set to folder for the action, then put back.</summary>
+    Private Shared Sub WithHelpFolder(folder As String, action As Action)
+        Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(CStr(Member(ProgramType("Functions"), "regPathToMyApp")) & "\Settings")
+            Dim was = key.GetValue("HelpAddress")
+            key.SetValue("HelpAddress", folder)
+            Try
+                action()
+            Finally
+                If was Is Nothing Then key.DeleteValue("HelpAddress", False) Else key.SetValue("HelpAddress", was)
+            End Try
+        End Using
+    End Sub
+
+    ' Help, User manual: the manual of the program's language is opened from the help folder. No
+    ' viewer is here: the "manual" the test puts there is a script, run as the system runs an opened file.
+    <Fact>
+    Public Sub UserManualOpensTheManualFromTheHelpFolder()
+        Ui.Run(
+            Sub()
+                Dim project As Global.ElectricalOM.main = Nothing
+                Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing)
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-help-" & Guid.NewGuid().ToString("N"))).FullName
+                Dim opened = IO.Path.Combine(folder, "opened")
+                Dim manual = IO.Path.Combine(folder, If(Electrical2OMeditionFunctions.lang = "_en", "ElectricalOM_Manual_EN.pdf", "ElectricalOM_Manual_GR.pdf"))
+                IO.File.WriteAllText(manual, "#!/bin/sh" & vbLf & "echo ""$0"" > '" & opened & "'" & vbLf)
+                Process.Start("chmod", "755 """ & manual & """").WaitForExit()
+                Dim said As List(Of String) = Nothing
+                WithHelpFolder(folder, Sub() said = Click(window, "ΕγχειριδιοΧρήσηςToolStripMenuItem"))
+                Assert.Empty(said)
+                For i = 1 To 100
+                    If IO.File.Exists(opened) AndAlso IO.File.ReadAllText(opened).Trim() <> "" Then Exit For
+                    Threading.Thread.Sleep(100)
+                Next
+                Assert.Equal(manual, IO.File.ReadAllText(opened).Trim())
+
+                ' The knowledge base is not in that folder: the program says it cannot open it.
+                WithHelpFolder(folder, Sub() said = Click(window, "KnowladgebaseToolStripMenuItem"))
+                Assert.Equal({"Error: Cannot find the specified file"}, said.ToArray())
+            End Sub)
+    End Sub
+
+    ' Maintenance, Install UK forms Access runtime: a script that fetches the installer from the help
+    ' folder and runs it unattended; it is a Windows script, which this system refuses to run.
+    <Fact>
+    Public Sub AccessRuntimeItemWritesTheInstallScriptForTheHelpFolder()
+        Ui.Run(
+            Sub()
+                Dim project As Global.ElectricalOM.main = Nothing
+                Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing)
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "eom-help-" & Guid.NewGuid().ToString("N"))
+                Dim script = Functions.TempDirectory() & "access_runtime.bat"
+                If IO.File.Exists(script) Then IO.File.Delete(script)
+                Dim said As List(Of String) = Nothing
+                WithHelpFolder(folder, Sub() said = Click(window, "InstallUKFormsAccessRuntimeToolStripMenuItem"))
+                Dim lines = IO.File.ReadAllLines(script)
+                Assert.StartsWith("powershell ""Import-Module BitsTransfer; Start-BitsTransfer '" & folder & "/AccessDatabaseEngine_X64.exe' '" & Functions.TempDirectory(), lines(0))
+                Assert.EndsWith(".exe"" /passive", lines(1))
+                Assert.Equal({"Error: Access denied"}, said.ToArray())
+            End Sub)
+    End Sub
+
+End Class
