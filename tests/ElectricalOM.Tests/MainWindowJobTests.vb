@@ -8,6 +8,7 @@ Public Class MainWindowJobTests
         ProgramData.Prepare()
         ProgramData.PrepareFrames()
         PublishDeviceLibrary()
+        Registered.WriteCircuitTypes()
     End Sub
 
     ''' <summary>The main window's menu item clicked: its handler called as the click reaches it; the boxes' texts.</summary>
@@ -169,6 +170,101 @@ Public Class MainWindowJobTests
                 Assert.StartsWith("powershell ""Import-Module BitsTransfer; Start-BitsTransfer '" & folder & "/AccessDatabaseEngine_X64.exe' '" & Functions.TempDirectory(), lines(0))
                 Assert.EndsWith(".exe"" /passive", lines(1))
                 Assert.Equal({"Error: Access denied"}, said.ToArray())
+            End Sub)
+    End Sub
+
+    Private Shared Function Options(project As Global.ElectricalOM.main, answer As Action(Of Global.ElectricalOM.OptionsNew)) As List(Of String)
+        Return Answering(Of Global.ElectricalOM.OptionsNew)(Sub() Invoke(project, "ΡυθμίσειςToolStripMenuItem_Click", Member(project, "ΡυθμίσειςToolStripMenuItem"), EventArgs.Empty),
+            Sub(f)
+                answer(f)
+                Ctl(Of Button)(f, "OK_Button").PerformClick()
+            End Sub)
+    End Function
+
+    ' Options, company logo: the picked image is stored and is the logo of the next new project's
+    ' info (the reports' logo); Reset gives the next project the program's own logo again.
+    <Fact>
+    Public Sub LogoPickedInOptionsIsTheNextNewProjectsLogo()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim logo = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-logo-" & Guid.NewGuid().ToString("N"))).FullName, "logo.png")
+                Using b As New Bitmap(37, 23)
+                    b.Save(logo, Imaging.ImageFormat.Png)
+                End Using
+                Try
+                    texts.AddRange(Options(project, Sub(f) texts.AddRange(Answering(Of Form)(Sub() Invoke(f, "PictureBoxLogo_Click", Member(f, "PictureBoxLogo"), EventArgs.Empty), Sub(d) ChooseFile(d, logo)))))
+                    Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                    Assert.Equal(logo, CStr(Functions.ValitadeRegistry().GetValue("TextBoxLogo")))
+                    texts.AddRange(Click(window, "NewFileToolStripMenuItem", "ShowNewForm"))
+                    Dim second = window.ActiveMain
+                    Assert.NotSame(project, second)
+                    Assert.Equal(logo, second.ProjectData.ProjectInfo.LogoDir)
+                    Assert.Equal(New Size(37, 23), CType(Member(Member(second.Options, "ProjectInfoControl1"), "PictureBoxLogo"), PictureBox).Image.Size)
+                Finally
+                    texts.AddRange(Options(project, Sub(f) Invoke(f, "ButtonResetLogo_Click", Member(f, "ButtonResetLogo"), EventArgs.Empty)))
+                End Try
+                Assert.Equal("", CStr(Functions.ValitadeRegistry().GetValue("TextBoxLogo")))
+                texts.AddRange(Click(window, "NewFileToolStripMenuItem", "ShowNewForm"))
+                Assert.Equal("", window.ActiveMain.ProjectData.ProjectInfo.LogoDir)
+            End Sub)
+    End Sub
+
+    ' Options, Cmax: ticked, the boards' maximum fault levels are worked out with the voltage factor 1.1.
+    <Fact>
+    Public Sub CmaxTickedRaisesTheMaximumFaultLevels()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim board = CType(net.ThreePhase.Parent, db)
+                Dim was As Boolean
+                texts.AddRange(Options(net.Project, Sub(f)
+                                                        was = f.CheckBoxCmax.Checked
+                                                        f.CheckBoxCmax.Checked = False
+                                                        f.CheckBoxCmax105.Checked = False
+                                                    End Sub))
+                texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                Dim before = net.ThreePhase.maxIsc
+                Assert.Equal(1.0, board.Cmax)
+                Try
+                    texts.AddRange(Options(net.Project, Sub(f) f.CheckBoxCmax.Checked = True))
+                    Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+                    Assert.Equal(1.1, board.Cmax)
+                    Assert.True(net.ThreePhase.maxIsc > before, before & " " & net.ThreePhase.maxIsc)
+                Finally
+                    texts.AddRange(Options(net.Project, Sub(f) f.CheckBoxCmax.Checked = was))
+                End Try
+            End Sub)
+    End Sub
+
+    ' Options, colour scheme and language are taken at the next start: closing the dialog says so, and stores them.
+    <Fact>
+    Public Sub ColourSchemeChangedAsksForARestartAndIsStored()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                Dim was = -1
+                Dim chosen = ""
+                Dim said = Options(project, Sub(f)
+                                                Dim box = Ctl(Of ComboBox)(f, "ComboBoxColorScheme")
+                                                was = box.SelectedIndex
+                                                box.SelectedIndex = If(was = 1, 0, 1)
+                                                chosen = box.Text
+                                            End Sub)
+                Try
+                    Assert.Equal({"Message: You must restart the application for changes to take effect"}, said.ToArray())
+                    Assert.Equal(chosen, CStr(Functions.ValitadeRegistry().GetValue("ComboBoxColorScheme")))
+                Finally
+                    Options(project, Sub(f) Ctl(Of ComboBox)(f, "ComboBoxColorScheme").SelectedIndex = was)
+                End Try
+                ' The same scheme again: nothing to restart for.
+                Assert.Empty(Options(project, Sub(f) Ctl(Of ComboBox)(f, "ComboBoxColorScheme").SelectedIndex = was))
             End Sub)
     End Sub
 
