@@ -19,7 +19,8 @@ Partial Public Class OptionsNew
 
     ''' <summary>
     ''' A blank phase label takes its default (L1, L2, L3). When two labels are the same, all
-    ''' three go back to the defaults, so the phases can always be told apart.
+    ''' three go back to the defaults, so the phases can always be told apart. The labels are then
+    ''' the ones the schematic and the tree write.
     ''' </summary>
     Sub ValidatePhaseLabels()
         If TextBoxL1txt.Text.Trim() = "" Then TextBoxL1txt.Text = "L1"
@@ -30,5 +31,8 @@ Partial Public Class OptionsNew
             TextBoxL2txt.Text = "L2"
             TextBoxL3txt.Text = "L3"
         End If
+        ElectricalOMCommon.GlobalData.PhaseLabelL1_DEF = TextBoxL1txt.Text
+        ElectricalOMCommon.GlobalData.PhaseLabelL2_DEF = TextBoxL2txt.Text
+        ElectricalOMCommon.GlobalData.PhaseLabelL3_DEF = TextBoxL3txt.Text
     End Sub
 End Class

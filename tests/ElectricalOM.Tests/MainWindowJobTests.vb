@@ -268,4 +268,49 @@ Public Class MainWindowJobTests
             End Sub)
     End Sub
 
+    ' Options, phase texts, Update way labels (answered OK): the ways of the boards already drawn are
+    ' labelled with the phase texts set; Predefined puts L1, L2, L3 back.
+    <Fact>
+    Public Sub PhaseTextsSetInOptionsLabelTheWaysOfTheBoards()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim feeder = Member(CType(net.ThreePhase.Parent, db).Tag, "Internal")
+                Dim labels = Function() Enumerable.Range(0, 6).Select(Function(i) CStr(Member(Member(CallByName(feeder, "WayShapes", CallType.Method, CUInt(i)), "_label_one"), "TextString"))).ToArray()
+                Dim before = labels()
+                Assert.Contains(before, Function(t) t.Contains("L2"))
+                ' Message boxes answered OK (before the dialog's answering closes them).
+                Dim pressOk As EventHandler = Sub(sender, e)
+                                                  For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+                                                      texts.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
+                                                      f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                                  Next
+                                              End Sub
+                Dim update = Sub(l1 As String, l2 As String, l3 As String)
+                                 AddHandler Application.Idle, pressOk
+                                 Try
+                                     texts.AddRange(Options(net.Project, Sub(f)
+                                                                             Ctl(Of TextBox)(f, "TextBoxL1txt").Text = l1
+                                                                             Ctl(Of TextBox)(f, "TextBoxL2txt").Text = l2
+                                                                             Ctl(Of TextBox)(f, "TextBoxL3txt").Text = l3
+                                                                             If l1 = "" Then Invoke(f, "ButtonPredefinedPhaseTxt_Click", Member(f, "ButtonPredefinedPhaseTxt"), EventArgs.Empty)
+                                                                             Invoke(f, "ButtonUpdateWayLabels_Click", Member(f, "ButtonUpdateWayLabels"), EventArgs.Empty)
+                                                                         End Sub))
+                                 Finally
+                                     RemoveHandler Application.Idle, pressOk
+                                 End Try
+                             End Sub
+                Try
+                    update("R", "Y", "B")
+                    Assert.Contains("Message: Update way labels in schematic?", texts)
+                    Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                    Assert.Equal(before.Select(Function(t) t.Replace("L1", "R").Replace("L2", "Y").Replace("L3", "B")).ToArray(), labels())
+                Finally
+                    update("", "", "")
+                End Try
+                Assert.Equal(before, labels())
+            End Sub)
+    End Sub
+
 End Class
