@@ -313,4 +313,28 @@ Public Class MainWindowJobTests
             End Sub)
     End Sub
 
+    ' Maintenance, Purge figures: a board drawn while out of the tree (as an interrupted paste leaves
+    ' one) has its figure taken off the schematic; the supply in the tree keeps its own.
+    <Fact>
+    Public Sub PurgeFiguresRemovesTheFigureOfABoardOutOfTheTree()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
+                Dim board = CType(net.ThreePhase.Parent, db)
+                Dim feeder = Member(board.Tag, "Internal")
+                Dim entities = Function() net.Project._schematics_control.ActiveDoc.Model.Entities.Cast(Of Object)().ToList()
+                Assert.Contains(feeder, entities())
+                ' The board taken out of the tree and drawn again.
+                board.Remove()
+                CallByName(board.Tag, "AddFigure", CallType.Method)
+                Assert.Contains(feeder, entities())
+                texts.AddRange(Click(window, "PurgeFiguresToolStripMenuItem"))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                Assert.DoesNotContain(feeder, entities())
+                Assert.Contains(Member(net.Supply.Tag, "Internal"), entities())
+            End Sub)
+    End Sub
+
 End Class
