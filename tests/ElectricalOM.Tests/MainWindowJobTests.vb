@@ -337,4 +337,42 @@ Public Class MainWindowJobTests
             End Sub)
     End Sub
 
+    ' Maintenance, Fix mirrored labels: the count of texts turned over is given; with none, the
+    ' project is left unchanged.
+    <Fact>
+    Public Sub FixMirroredLabelsSaysHowManyWereFixed()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
+                SetMember(net.Project, "isSave", "")
+                Dim said = Click(window, "FixMirroredLabelsToolStripMenuItem")
+                Assert.Equal({"Message: 0 label(s) fixed."}, said.ToArray())
+                Assert.Equal("", net.Project.isSave)
+            End Sub)
+    End Sub
+
+    ' Maintenance, Enable .NET 3.5: the dialog's Enable button runs the program's own setup script,
+    ' which is not in the sources: the program says it cannot find it.
+    <Fact>
+    Public Sub EnableNet35RunsTheProgramsSetupScript()
+        Ui.Run(
+            Sub()
+                Dim project As Global.ElectricalOM.main = Nothing
+                Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing)
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim said As New List(Of String)
+                Dim shown = False
+                said.AddRange(Answering(Of FrameWork35)(Sub() Invoke(window, "Enablenet35FrameworkToolStripMenuItem_Click", Member(window, "Enablenet35FrameworkToolStripMenuItem"), EventArgs.Empty),
+                    Sub(f)
+                        shown = True
+                        said.AddRange(Answering(Of Form)(Sub() Invoke(f, "Button1_Click", Member(f, "Button1"), EventArgs.Empty), Nothing))
+                        f.Close()
+                    End Sub))
+                Assert.True(shown)
+                Assert.Equal({"Error: Cannot find the specified file"}, said.ToArray())
+            End Sub)
+    End Sub
+
 End Class
