@@ -375,4 +375,32 @@ Public Class MainWindowJobTests
             End Sub)
     End Sub
 
+    ' Options, circuit prefix and description in separate lines: a circuit's label puts its
+    ' description under its prefix instead of after a hyphen.
+    <Fact>
+    Public Sub PrefixAndDescriptionInSeparateLines()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim circuit = net.SinglePhase
+                circuit.PlanPrefix = "C7"
+                circuit._Description = "Sockets"
+                Dim was As Boolean
+                Dim label = Function() circuit.DescriptionWithPrefixNewLineOrNot("")
+                texts.AddRange(Options(net.Project, Sub(f)
+                                                        was = Ctl(Of CheckBox)(f, "CheckBoxPrefixDescriptionLine").Checked
+                                                        Ctl(Of CheckBox)(f, "CheckBoxPrefixDescriptionLine").Checked = True
+                                                    End Sub))
+                Try
+                    Assert.StartsWith("C7" & vbNewLine & "Sockets", label())
+                    texts.AddRange(Options(net.Project, Sub(f) Ctl(Of CheckBox)(f, "CheckBoxPrefixDescriptionLine").Checked = False))
+                    Assert.StartsWith("C7-Sockets", label())
+                Finally
+                    texts.AddRange(Options(net.Project, Sub(f) Ctl(Of CheckBox)(f, "CheckBoxPrefixDescriptionLine").Checked = was))
+                End Try
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+            End Sub)
+    End Sub
+
 End Class
