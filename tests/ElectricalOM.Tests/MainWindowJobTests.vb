@@ -403,4 +403,33 @@ Public Class MainWindowJobTests
             End Sub)
     End Sub
 
+    ' Options, Update label height: the heights set in its dialog are the project's, and the final
+    ' circuits' labels on every page take theirs.
+    <Fact>
+    Public Sub LabelHeightSetFromOptionsResizesTheCircuitsLabels()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim figure = CType(Member(net.ThreePhase.Tag, "Internal"), MiviTro.Professional.vdPrimaries.vdFigure)
+                ' The circuit's label, as the options' Update circuit labels writes it.
+                CallByName(net.ThreePhase.Tag, "GeneralDescription", CallType.Method)
+                Dim label = Member(figure, "_label_one")
+                Dim before = CDbl(Member(label, "Height"))
+                Dim height = If(before > 1.5, 0.75D, 1.75D)
+                texts.AddRange(Options(net.Project, Sub(f) texts.AddRange(Answering(Of Global.ElectricalOM.SchematicLabelsHeight)(
+                    Sub() Invoke(f, "ButtonUpdateLabelHeight_Click", Member(f, "ButtonUpdateLabelHeight"), EventArgs.Empty),
+                    Sub(d)
+                        Ctl(Of NumericUpDown)(d, "NumericUpDownFC").Value = height
+                        Ctl(Of RadioButton)(d, "RadioButton3").Checked = True
+                        Invoke(d, "OK_Button_Click", Member(d, "OK_Button"), EventArgs.Empty)
+                    End Sub))))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                Assert.Equal(CDbl(height), net.Project.ProjectData.LabelSize.FCs)
+                Assert.True(net.Project.ProjectData.LabelSize.FCUse)
+                Dim factor = net.Project._schematics_control._ptr_root.LabelHeightFactor(figure.Layer)
+                Assert.Equal(If(factor = 1, CDbl(height), PelmeRa.RootContainer.ScaledLabelHeight(height, factor)), CDbl(Member(label, "Height")), 6)
+            End Sub)
+    End Sub
+
 End Class
