@@ -432,4 +432,26 @@ Public Class MainWindowJobTests
             End Sub)
     End Sub
 
+    ' Maintenance, Recreate protective devices: every device of the active project is raised again,
+    ' so a circuit's device symbol gone from its way is drawn anew.
+    <Fact>
+    Public Sub RecreateProtectiveDevicesDrawsTheDevicesAgain()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
+                Dim feeder = Member(CType(net.ThreePhase.Parent, db).Tag, "Internal")
+                Dim devices = Function() CType(CallByName(feeder, "getDevicesOfWay", CallType.Method, 0, False), IEnumerable).Cast(Of MiviTro.Professional.vdPrimaries.vdFigure)().ToList()
+                Dim gone = Assert.Single(devices())
+                gone.Deleted = True
+                texts.AddRange(Click(window, "RecreateProtectiveDevicesToolStripMenuItem"))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                Dim drawn = Assert.Single(devices())
+                Assert.NotSame(gone, drawn)
+                Assert.False(drawn.Deleted)
+                Assert.Equal(gone.GetType(), drawn.GetType())
+            End Sub)
+    End Sub
+
 End Class
