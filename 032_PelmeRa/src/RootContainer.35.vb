@@ -800,9 +800,9 @@ Partial Public Class RootContainer
 
         Me._supply_selection_dialog = New SupplySelectionX(_anafora1, _options2, _group, Me)
         Dim _downstream As SwitchBoardOM = TryCast(_group, SwitchBoardOM)
-        ' The callback casts its argument to SwitchBoardOM, so it throws for any other group.
+        ' A picked group that is no switchboard offers no tie ways.
         Me._supply_selection_dialog.TieWays =
-            Function(_input_tie_way_box As GroupOM) _tie_ways_to_connect(_downstream, CType(CType(_input_tie_way_box, CircuitOM), SwitchBoardOM))
+            Function(_input_tie_way_box As GroupOM) _tie_ways_to_connect(_downstream, TryCast(_input_tie_way_box, SwitchBoardOM))
         Me._supply_selection_dialog.SplitContainer2.SplitterDistance = 400
         Me._supply_selection_dialog.TopMost = True ' bring to foreground
         Me._supply_selection_dialog.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
