@@ -350,4 +350,32 @@ Public Class CircuitOperationTests
             End Sub)
     End Sub
 
+    ''' <summary>Convert a circuit (confirmed) to a floating load in its way, and back again to a connected one.</summary>
+    <Fact>
+    Public Sub CircuitConvertsToAFloatingLoadAndBack()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                project.TreeView1.SelectedNode = net.SinglePhase
+                Choose(project, "ΜετατροπήΣεΠίνακαΔιανομήςToolStripMenuItem_Click", "ΜετατροπήΣεΠίνακαΔιανομήςToolStripMenuItem", texts)
+                Assert.False(Failed(texts), String.Join(vbLf, texts))
+                Assert.Contains(texts, Function(t) t.EndsWith("Please confirm conversion"))
+                Dim floating = Assert.IsType(Of element)(board.Nodes(1))
+                Assert.NotSame(net.SinglePhase, floating)
+                Assert.True(floating.Floating)
+                Assert.Equal(net.SinglePhase.Key, floating.Key)
+                Assert.NotNull(floating.ExtendedTag)
+
+                project.TreeView1.SelectedNode = floating
+                Choose(project, "ΜετατροπήΣεΠίνακαΔιανομήςToolStripMenuItem_Click", "ΜετατροπήΣεΠίνακαΔιανομήςToolStripMenuItem", texts)
+                Assert.False(Failed(texts), String.Join(vbLf, texts))
+                Dim connected = Assert.IsType(Of element)(board.Nodes(1))
+                Assert.False(connected.Floating)
+                Assert.NotNull(connected.ExtendedTag)
+            End Sub)
+    End Sub
+
 End Class

@@ -451,7 +451,7 @@ Namespace Layouts
 
             For Each _elm In _list
 
-                Dim _p As gPoint = (t._term(_elm.BoundingBox))
+                Dim _p As gPoint = (t.TerminalPoint(_elm.BoundingBox))
 
                 If _value Is Nothing Then _value = _p Else If _max(_p, _value) = 1 Then _value = _p
 
