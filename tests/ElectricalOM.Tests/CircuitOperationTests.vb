@@ -378,4 +378,39 @@ Public Class CircuitOperationTests
             End Sub)
     End Sub
 
+    ''' <summary>Clone ways to the boards of the same equipment type (confirmed): of two sub-boards of one type, the other takes copies of the selected one's circuits.</summary>
+    <Fact>
+    Public Sub CloneWaysCopiesTheCircuitsToABoardOfTheSameEquipmentType()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                For i = 1 To 2
+                    project.TreeView1.SelectedNode = board
+                    Click(project, "TPNToolStripMenuItem_Click", "TPNToolStripMenuItem", texts)
+                Next
+                Dim subs = board.Nodes.Cast(Of Object)().OfType(Of db)().ToList()
+                Assert.Equal(2, subs.Count)
+                Dim source = subs(0), target = subs(1)
+                project.TreeView1.SelectedNode = source
+                Click(project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
+                project.TreeView1.SelectedNode = source
+                Click(project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
+                Assert.False(Failed(texts), String.Join(vbLf, texts))
+                source.EqTag = "Flat"
+                target.EqTag = "Flat"
+
+                project.TreeView1.SelectedNode = source
+                Choose(project, "CloneWaysToSameEquipmentTagToolStripMenuItem_Click", "CloneWaysHavingTheSameTagToolStripMenuItem", texts)
+                Assert.False(Failed(texts), String.Join(vbLf, texts))
+                Assert.Contains(texts, Function(t) t.Contains("Continue Clone ways to 1 elements with Equipment type: Flat"))
+                Dim circuits = target.Nodes.Cast(Of Object)().Where(Function(n) Not TypeOf n Is spare).Cast(Of element)().ToList()
+                Assert.Equal({3, 1}, circuits.Select(Function(c) CInt(c.type)))
+                Assert.Equal(source.Nodes.Count, target.Nodes.Count)
+                Assert.All(circuits, Sub(c) Assert.NotNull(c.ExtendedTag))
+            End Sub)
+    End Sub
+
 End Class
