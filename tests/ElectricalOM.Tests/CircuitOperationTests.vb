@@ -1,7 +1,7 @@
 Imports ElectricalOMCommon
 Imports Xunit
 
-''' <summary>The project window's circuit operations: motor starter, generator supply, spare ways, diversity, phase, equipment type, street lighting and unknown networks, paste special, cut and delete.</summary>
+''' <summary>The project window's circuit operations: motor starter, spare ways, diversity, change phase, floating boards and loads, street lighting and unknown networks, paste special, cut and delete of a tree multi-selection, clone ways by equipment type.</summary>
 Public Class CircuitOperationTests
 
     Public Sub New()
@@ -86,7 +86,7 @@ Public Class CircuitOperationTests
         texts.AddRange(Pressing(Of Form)(Sub() Invoke(project, handler, Member(project, item), EventArgs.Empty), button, Nothing))
     End Sub
 
-    ''' <summary>A plain figure under the name of an installed symbol the plain library lacks (the motor's).</summary>
+    ''' <summary>A plain figure under the name of an installed symbol the plain library lacks (the motor's, the lamp's).</summary>
     Private Shared Sub AddSymbol(doc As MiviTro.Professional.vdObjects.vdDocument, name As String)
         If doc.Blocks.FindName(name) IsNot Nothing Then Return
         Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, name)
