@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Report classes whose layout files are not among the sources. Each is declared here so the
 ''' report builders that create it and hand it its data set compile and run. A schedule variant
-''' takes the layout of the report for the same data set; the others have no layout of their own.
+''' takes the layout of the report for the same data set; the others that print have the plain layout of
+''' PlainReportLayout.
 ''' </summary>
 
 Public Class ATSScheduleReport
@@ -54,6 +55,10 @@ End Class
 
 Public Class AnalyticalCalculationReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "ELEMENT", {"'Circuit'", "[description]"}, {"'Supply from'", "[source]"}, {"'Conductors'", "[conductors]"}, {"'Ib (A)'", "[Ib]"}, {"'In (A)'", "[In]"}, {"'Zs (Ω)'", "[EarthFault_Zs]"}, {"'VD total'", "[VD_FromSource_L1]"})
+    End Sub
 End Class
 
 Public Class ArcFlashPPECategories
@@ -79,14 +84,26 @@ End Class
 
 Public Class BoardsReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "Board", {"'Description'", "[description]"}, {"'Supply from'", "[supply_from]"}, {"'Phase'", "[phase]"}, {"'Voltage'", "[volts]"}, {"'Protection'", "[protection]"}, {"'Incomer'", "[incomer]"}, {"'Cable'", "[cable]"})
+    End Sub
 End Class
 
 Public Class BriefCalculationReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "ELEMENT", {"'Way'", "[way]"}, {"'Description'", "[description]"}, {"'Ib ≤ In'", "[ibVsIn]"}, {"'Zs ≤ max Zs'", "[zs_totalVsMaxZs]"}, {"'VD ≤ max VD'", "[vdVSvdmax]"}, {"'Status'", "[status]"})
+    End Sub
 End Class
 
 Public Class CascadingReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "Cacading", {"[Labels.Distibution]", "[DB]"}, {"[Labels.Device]", "[PD]"}, {"'Fault in (kA)'", "[FaultIn]"}, {"'Fault out (kA)'", "[FaultOut]"}, {"[Labels.UseLimiting]", "[UseLimiting]"})
+    End Sub
 End Class
 
 Public Class CircuitNotesReport
@@ -95,6 +112,7 @@ Public Class CircuitNotesReport
     ''' <summary>The reports tab sets NoWarnings on the page it adds when no board has any.</summary>
     Public Sub New()
         Parameters.Add(New DevExpress.XtraReports.Parameters.Parameter With {.Name = "NoWarnings", .Type = GetType(Boolean), .Value = False, .Visible = False})
+        ApplyPlainLayout(Me, "[Labels.Report_label]", "ELEMENT", {"[Labels.description_label]", "[Description]"}, {"[Labels.status_label]", "[status]"}, {"[Labels.warning]", "[warning]"}, {"[Labels.note]", "[note]"})
     End Sub
 End Class
 
@@ -152,10 +170,18 @@ End Class
 
 Public Class EqTagReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "Board", {"'Tag'", "[EqTag]"}, {"'Description'", "[description]"}, {"'Supply from'", "[supply_from]"}, {"'Location'", "[location]"})
+    End Sub
 End Class
 
 Public Class EquipmentTypeTotalLoadsReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "BoardTotals", {"'Board'", "[Board]"}, {"'Allowed (kVA)'", "[TotalAllowed_KVA]"}, {"'Used (kVA)'", "[TotalUsedKVA]"}, {"'Spare (%)'", "[SparePer]"})
+    End Sub
 End Class
 
 Public Class GEMCReadersReport
@@ -164,14 +190,26 @@ End Class
 
 Public Class HarmonicsReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "Board", {"'Description'", "[description]"}, {"'Supply from'", "[supply_from]"}, {"'Phase'", "[phase]"}, {"'L1 (%)'", "[H1_per]"}, {"'L2 (%)'", "[H2_per]"}, {"'L3 (%)'", "[H3_per]"}, {"'N (%)'", "[HN_per]"})
+    End Sub
 End Class
 
 Public Class ITSystemTouchVoltageReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "Board", {"'Description'", "[description]"}, {"'Supply from'", "[supply_from]"}, {"'Cable'", "[cable]"}, {"'Touch voltage'", "[ITTouchVolts]"}, {"'Limit'", "[ITTouchVoltsLimit]"})
+    End Sub
 End Class
 
 Public Class ITSystemTouchVoltageReport1stFault
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "Board", {"'Description'", "[description]"}, {"'Supply from'", "[supply_from]"}, {"'First fault'", "[FirstFault]"}, {"'Touch voltage'", "[TouchVoltsCalculated]"}, {"'RA max'", "[RAmax]"})
+    End Sub
 End Class
 
 Public Class LightingColumnsReport
@@ -184,6 +222,10 @@ End Class
 
 Public Class LoadTypesReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "LoadType", {"'Load type'", "[LoadType]"}, {"'Phase'", "[Phase]"}, {"'Number'", "[Number]"}, {"'Load (kVA)'", "[TotalLoad]"}, {"'Diversified (kVA)'", "[TotalLoadDF]"})
+    End Sub
 End Class
 
 Public Class MobileEOMTestResultsReport
@@ -200,10 +242,18 @@ End Class
 
 Public Class ProtectiveDevicesCommissioningReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "Commissioning", {"'Circuit'", "[CircuitDescription]"}, {"'Supplied from'", "[SuppliedFrom]"}, {"'Device'", "[DeviceDescription]"}, {"'Rating'", "[DeviceRating]"}, {"'Icu'", "[Icu]"}, {"'Settings'", "[Settings]"})
+    End Sub
 End Class
 
 Public Class SupplyAndDBsList
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "Board", {"[Labels.phase]", "[phase]"}, {"[Labels.description]", "[description]"}, {"[Labels.supply_from]", "[supply_from]"}, {"[Labels.cable]", "[cable]"}, {"[Labels.volts]", "[volts]"})
+    End Sub
 End Class
 
 Public Class TopFrameReport
@@ -216,6 +266,7 @@ Public Class VoltageDropReport
     ''' <summary>The reports tab sets CtVisible from the project's use of current transformers.</summary>
     Public Sub New()
         Parameters.Add(New DevExpress.XtraReports.Parameters.Parameter With {.Name = "CtVisible", .Type = GetType(Boolean), .Value = False, .Visible = False})
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "ELEMENT", {"[Labels.way_label]", "[way]"}, {"[Labels.description_label]", "[Description]"}, {"[Labels.cable_label]", "[Cable]"}, {"'Ib (A)'", "[Ib]"}, {"[Labels.vd_circuit_label]", "[vd_circuit]"}, {"[Labels.vd_total_label]", "[vd_total]"})
     End Sub
 End Class
 
@@ -225,11 +276,16 @@ Public Class WarningReport
     ''' <summary>The reports tab sets NoWarnings on the page it adds when no board has any.</summary>
     Public Sub New()
         Parameters.Add(New DevExpress.XtraReports.Parameters.Parameter With {.Name = "NoWarnings", .Type = GetType(Boolean), .Value = False, .Visible = False})
+        ApplyPlainLayout(Me, "[Labels.Report_label]", "ELEMENT", {"[Labels.description_label]", "[Description]"}, {"[Labels.status_label]", "[status]"}, {"[Labels.warning]", "[warning]"}, {"[Labels.note]", "[note]"})
     End Sub
 End Class
 
 Public Class ZsReport
     Inherits DevExpress.XtraReports.UI.XtraReport
+
+    Public Sub New()
+        ApplyPlainLayout(Me, "[TopFrame.ReportTitle]", "ELEMENT", {"'Way'", "[way]"}, {"'Description'", "[Description]"}, {"'Cable'", "[Cable]"}, {"'Protective device'", "[ProtectiveDevices]"}, {"'R1+R2 (Ω)'", "[R1R2]"}, {"'t (s)'", "[t]"}, {"'Status'", "[status]"})
+    End Sub
 End Class
 
 ''' <summary>

@@ -69,13 +69,25 @@ Public Class ReportJobTests
                 For Each name In {"Circuits schedule", "Circuits schedule with incomers", "Circuits schedule (simple)", "Circuits schedule (simple #2)",
                                   "Short circuit evaluation", "Conductor energy losses", "Consumption kWh_year",
                                   "Cables schedule", "Cables schedule (#2)", "Cables schedule with volt drop", "Cables schedule with protective device settings",
-                                  "Selectivity study results", "Selectivity  study analysis", "Selectivity study analysis (Overcurrent)"}
+                                  "Selectivity study results", "Selectivity  study analysis", "Selectivity study analysis (Overcurrent)",
+                                  "Protective devices commissioning", "Warnings"}
                     Dim body = PdfText(files(name), 3, 0)
                     For Each circuit In {"DB1", "FC1", "FC2"}
                         Assert.True(body.Contains(circuit), name & " lacks " & circuit & ":" & vbLf & body)
                     Next
                 Next
                 Assert.Matches("Description\s+Supply", PdfText(files("Main supply"), 3, 0))
+                ' The reports whose designer parts are lost print their title, and those that list boards the board.
+                For Each name In {"Maximum demand", "Voltage drop analysis", "Zs - Earth fault loop impedance", "Brief calculations", "Analytical calculations",
+                                  "Boards schedule", "Harmonic assessment", "Equipment type loads", "List of sources and distribution equipment",
+                                  "Short circuit current limiting", "Protective devices commissioning",
+                                  "Connected loads analysis", "Equipment Type", "IT System 1st Fault Touch Voltage", "IT System 2nd Fault Touch Voltage"}
+                    Dim body = PdfText(files(name), 3, 0)
+                    Assert.True(body.Contains(name & " report"), name & " lacks its title:" & vbLf & body)
+                    If Not name.StartsWith("IT System") AndAlso Not name.StartsWith("Equipment Type") AndAlso name <> "Connected loads analysis" Then Assert.True(body.Contains("DB1"), name & " lacks DB1:" & vbLf & body)
+                Next
+                Assert.Matches("DB1 \[Sub-Circuits\]\s+5\.8", PdfText(files("Maximum demand"), 3, 0))
+                Assert.Contains("Circuit notes", PdfText(files("Circuit notes"), 3, 0))
             End Sub)
     End Sub
 
