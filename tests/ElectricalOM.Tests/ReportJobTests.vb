@@ -70,7 +70,7 @@ Public Class ReportJobTests
                                   "Short circuit evaluation", "Conductor energy losses", "Consumption kWh_year",
                                   "Cables schedule", "Cables schedule (#2)", "Cables schedule with volt drop", "Cables schedule with protective device settings",
                                   "Selectivity study results", "Selectivity  study analysis", "Selectivity study analysis (Overcurrent)",
-                                  "Protective devices commissioning", "Warnings"}
+                                  "Protective devices commissioning", "Warnings", "Voltage drop analysis", "Zs - Earth fault loop impedance", "Brief calculations"}
                     Dim body = PdfText(files(name), 3, 0)
                     For Each circuit In {"DB1", "FC1", "FC2"}
                         Assert.True(body.Contains(circuit), name & " lacks " & circuit & ":" & vbLf & body)

@@ -80,13 +80,10 @@ Public Class TreeNode
         [DBType] = FC
         [DeviceA] = FC
         [DeviceB] = FC
-        [Earth_Fault_Loop_Loads] = FC
         [element_initial_warning] = FC
         [fc_node] = FC
         [FinalLoad] = FC
-        [HiddenFromRaceways] = FC
         [Layout] = FC
-        [NeutralCPC] = FC
         [StandardFinalCircuit] = FC
         [SupportedElement] = FC
         [TypeElement] = FC
@@ -212,6 +209,9 @@ Public Class TreeNode
         [session]
         [Pl]
         [ReferenceNode]
+        [Earth_Fault_Loop_Loads]
+        [HiddenFromRaceways]
+        [NeutralCPC]
     End Enum
 
     ''' <summary>
