@@ -1,0 +1,276 @@
+Imports ElectricalOMCommon
+Imports MiviTro.Professional.vdPrimaries
+Imports Xunit
+
+''' <summary>The project window's other schematic jobs: page history, reorder and paper, layout modes, labels, drawing mode, board pages, resize, operation sequence and export.</summary>
+Public Class SchematicJobTests
+
+    Public Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        PublishDeviceLibrary()
+        WriteCircuitTypes()
+    End Sub
+
+    Private Shared Function AllControls(c As Control) As List(Of Control)
+        Dim all As New List(Of Control) From {c}
+        For Each child As Control In c.Controls
+            all.AddRange(AllControls(child))
+        Next
+        Return all
+    End Function
+
+    Private Shared Sub NoErrors(texts As List(Of String))
+        Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+    End Sub
+
+    ''' <summary>The page bar's back and forward buttons walk the pages shown before.</summary>
+    <Fact>
+    Public Sub PageHistoryGoesBackAndForward()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project = BuildNetwork(texts).Project
+                Dim first = project.LayersComboBox.SelectedItem
+                Assert.NotNull(first)
+                Click(project, "ToolStripButtonInsertDraftingPage_Click", "ToolStripButtonInsertDraftingPage", texts)
+                Dim drafting = project.LayersComboBox.SelectedItem
+                Assert.NotSame(first, drafting)
+
+                Click(project, "ToolStripButtonPageBack_Click", "ToolStripButtonPageBack", texts)
+                NoErrors(texts)
+                Assert.Same(first, project.LayersComboBox.SelectedItem)
+                Assert.True(Ctl(Of ToolStripButton)(project, "ToolStripButtonForward").Enabled)
+                Click(project, "ToolStripButtonForward_Click", "ToolStripButtonForward", texts)
+                NoErrors(texts)
+                Assert.Same(drafting, project.LayersComboBox.SelectedItem)
+            End Sub)
+    End Sub
+
+    ''' <summary>The reorder dialog moves a page down; the page list and the schematic's pages take the new order.</summary>
+    <Fact>
+    Public Sub PagesAreReordered()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project = BuildNetwork(texts).Project
+                Click(project, "ToolStripButtonInsertDraftingPage_Click", "ToolStripButtonInsertDraftingPage", texts)
+                Dim items = project.LayersComboBox.Items.Cast(Of PelmeRa.LayersItem)().ToList()
+                Assert.True(items.Count >= 2)
+                project.LayersComboBox.SelectedItem = items(0)
+
+                texts.AddRange(Answering(Of Global.ElectricalOM.ReorderPages)(
+                    Sub() Invoke(project, "ToolStripButtonReorderPages_Click", Member(project, "ToolStripButtonReorderPages"), EventArgs.Empty),
+                    Sub(f)
+                        CType(Member(f, "ButtonDown"), Button).PerformClick()
+                        CType(Member(f, "OK_Button"), Button).PerformClick()
+                    End Sub))
+                NoErrors(texts)
+                Dim now = project.LayersComboBox.Items.Cast(Of PelmeRa.LayersItem)().ToList()
+                Assert.Same(items(1), now(0))
+                Assert.Same(items(0), now(1))
+                Assert.Same(items(0), project.LayersComboBox.SelectedItem)
+                ' The schematic's own page order follows.
+                Dim pages = CType(Member(Member(project._schematics_control._ptr_root, "_layers_items_dictionary"), "Keys"), IEnumerable(Of vdLayer)).ToList()
+                Assert.Same(items(1).Tag, pages(0))
+                Assert.Same(items(0).Tag, pages(1))
+            End Sub)
+    End Sub
+
+    ''' <summary>Another paper size from the page bar gives the active page's frame that size.</summary>
+    <Fact>
+    Public Sub PaperSizeSetsThePageFrame()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project = BuildNetwork(texts).Project
+                Dim root = project._schematics_control._ptr_root
+                Dim paper = Ctl(Of ToolStripComboBox)(project, "ToolStripComboBoxPaperSize")
+                Dim frame As PelmeRa.Frame = root._layers_frames_dictionary(project._schematics_control.ActiveDoc.ActiveLayer)
+                Dim other = paper.Items.Cast(Of Object)().First(Function(i) Not Equals(i, frame._frame_size))
+                texts.AddRange(Answering(Of Form)(Sub() paper.SelectedItem = other, Nothing))
+                NoErrors(texts)
+                Assert.Equal(other, frame._frame_size)
+            End Sub)
+    End Sub
+
+    ''' <summary>The layout button's straight item lays the selected board out straight; its auto item back again.</summary>
+    <Fact>
+    Public Sub StraightLayoutIsSetForTheBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim board = CType(net.ThreePhase.Parent, db)
+                project.TreeView1.SelectedNode = board
+                Click(project, "ToolStripButtonRefreshDBLayout_Click", "ToolStripMenuItemStraightLayout", texts)
+                NoErrors(texts)
+                Dim layout = CType(Invoke(project, "_layout_of_board", board), PelmeRa.Primitives.LayoutOM)
+                Assert.True(layout.StraightLayout)
+                Invoke(project, "ToolStripButtonRefreshDBLayout_DropDownOpening", Member(project, "ToolStripButtonRefreshDBLayout"), EventArgs.Empty)
+                Assert.True(Ctl(Of ToolStripMenuItem)(project, "ToolStripMenuItemStraightLayout").Checked)
+
+                Click(project, "ToolStripButtonRefreshDBLayout_Click", "ToolStripMenuItemAutoLayout", texts)
+                NoErrors(texts)
+                Assert.False(layout.StraightLayout)
+            End Sub)
+    End Sub
+
+    ''' <summary>Labels orientation, reversed for devices and final loads on all pages.</summary>
+    <Fact>
+    Public Sub LabelsOrientationIsReversed()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                texts.AddRange(Answering(Of Global.ElectricalOM.LabelsOrientation)(
+                    Sub() Invoke(project, "LabelsOrientationToolStripMenuItem_Click", Member(project, "LabelsOrientationToolStripMenuItem"), EventArgs.Empty),
+                    Sub(f)
+                        CType(Member(f, "RadioButton1"), RadioButton).Checked = True
+                        f.AcceptButton.PerformClick()
+                    End Sub))
+                NoErrors(texts)
+                Dim internal = CType(net.ThreePhase.Tag, PelmeRa.Primitives.CircuitOM).Internal
+                Assert.True(CBool(Member(internal, "LabelOneOrientationReversed")))
+            End Sub)
+    End Sub
+
+    ''' <summary>Drawing mode locks the page bar while on; off again it frees it.</summary>
+    <Fact>
+    Public Sub DrawingModeLocksThePageBar()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project = BuildNetwork(texts).Project
+                Dim button = Ctl(Of ToolStripButton)(project, "ToolStripButtonDrawingMode")
+                texts.AddRange(Answering(Of Form)(Sub() button.Checked = True, Nothing))
+                NoErrors(texts)
+                Assert.True(CBool(Member(project, "DrawingModeEnabled")))
+                Assert.False(project.LayersComboBox.Enabled)
+                texts.AddRange(Answering(Of Form)(Sub() button.Checked = False, Nothing))
+                NoErrors(texts)
+                Assert.True(project.LayersComboBox.Enabled)
+            End Sub)
+    End Sub
+
+    ''' <summary>The operation sequence item opens the sequence window for the selected circuit.</summary>
+    <Fact>
+    Public Sub OperationSequenceOpensForTheCircuit()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                project.TreeView1.SelectedNode = net.SinglePhase
+                Click(project, "MOperationSequenceToolStripMenuItem_Click", "OperationSequenceToolStripMenuItem", texts)
+                NoErrors(texts)
+                Dim seq = Application.OpenForms.OfType(Of DevicesSequence)().Single()
+                Assert.Same(net.SinglePhase, seq.el)
+                seq.Close()
+            End Sub)
+    End Sub
+
+    ''' <summary>The board pages button draws the selected board's single-line pages, a column a circuit.</summary>
+    <Fact>
+    Public Sub BoardPagesDrawTheBoardsCircuits()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim board = CType(net.ThreePhase.Parent, db)
+                project.TreeView1.SelectedNode = board
+                Dim seen As db = Nothing
+                Dim words As New List(Of String)
+                texts.AddRange(Answering(Of Global.ElectricalOM.DBPrintPages)(
+                    Sub() Invoke(project, "ToolStripButtonDBpages_Click", Member(project, "ToolStripButtonDBpages"), EventArgs.Empty),
+                    Sub(f)
+                        Try
+                            seen = f.db
+                            Dim doc = CType(Member(f, "ActiveDoc"), MiviTro.Professional.vdObjects.vdDocument)
+                            words.AddRange(doc.Model.Entities.Cast(Of Object)().OfType(Of MiviTro.Professional.vdFigures.vdMText)().Select(Function(t) t.TextString))
+                        Finally
+                            f.Close()
+                        End Try
+                    End Sub))
+                NoErrors(texts)
+                Assert.Same(board, seen)
+                ' A column a circuit: the board's name heads the page, each circuit's description stands under its way.
+                Assert.Contains(board.Description, words)
+                Assert.Contains(net.ThreePhase.Description, words)
+                Assert.Contains(net.SinglePhase.Description, words)
+            End Sub)
+    End Sub
+
+    ''' <summary>The resize button's window widens the selected board's figure.</summary>
+    <Fact>
+    Public Sub ResizeFigureWidensTheBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim board = CType(net.ThreePhase.Parent, db)
+                project.TreeView1.SelectedNode = board
+                Dim feeder = CType(board.Tag.Internal, PelmeRa.VDFTypes.CustomFeeder)
+                Dim width = feeder.WidthScale
+                Click(project, "ToolStripButtonResizeFigure_Click", "ToolStripButtonResizeFigure", texts)
+                NoErrors(texts)
+                Dim resize = Application.OpenForms.OfType(Of Global.ElectricalOM.ResizeSymbol)().Single()
+                Try
+                    texts.AddRange(Answering(Of Form)(Sub() CType(Member(resize, "ButtonIncreaseWidth"), Button).PerformClick(), Nothing))
+                Finally
+                    resize.Close()
+                End Try
+                NoErrors(texts)
+                Assert.Equal(width + 0.5, feeder.WidthScale)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The page bar's export: refused while no licence method runs; behind the check (the state a
+    ''' passed check leaves) it writes the shown page in the engine's own format.
+    ''' </summary>
+    <Fact>
+    Public Sub ExportIsRefusedThenWritesThePage()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project = BuildNetwork(texts).Project
+                Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "eom-export-" & Guid.NewGuid().ToString("N") & ".vdml")
+                Click(project, "ToolStripButtonExport_Click", "ToolStripButtonExport", texts)
+                Assert.Contains(texts, Function(t) t.Contains("License restriction. Action denied."))
+                texts.Clear()
+                SetMember(project, "LicenseMethodRunning", Global.ElectricalOM.LicenseMethod.Licensed)
+                Try
+                    ' The Save As dialog is given the file name; the message after it is closed.
+                    Using t As New Timer With {.Interval = 300}
+                        AddHandler t.Tick,
+                            Sub()
+                                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal).ToList()
+                                    Dim all = AllControls(f)
+                                    Dim name = all.OfType(Of ComboBox)().FirstOrDefault(Function(c) c.Text = "ElectricalOM_Schematic_Export")
+                                    If name IsNot Nothing Then
+                                        name.Text = path
+                                        all.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                                    Else
+                                        texts.Add(f.Text)
+                                        f.Close()
+                                    End If
+                                Next
+                            End Sub
+                        t.Start()
+                        Click(project, "ToolStripButtonExport_Click", "ToolStripButtonExport", texts)
+                    End Using
+                Finally
+                    SetMember(project, "LicenseMethodRunning", Global.ElectricalOM.LicenseMethod.NotSet)
+                End Try
+                NoErrors(texts)
+                Assert.True(IO.File.Exists(path), String.Join(vbLf, texts))
+                IO.File.Delete(path)
+            End Sub)
+    End Sub
+
+End Class
