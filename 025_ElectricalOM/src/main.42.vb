@@ -336,6 +336,9 @@ skip_tot_dbs:
                     End If
                 End If
 
+            Else
+                ' A cable feeder: its R1 and X1 for the size it has now, as a circuit's.
+                _set_conductor_from_cable(DB)
             End If
             ' Class2 boards carry no protective-conductor impedance.
             If DB.Class2 Then

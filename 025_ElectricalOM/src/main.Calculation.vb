@@ -421,7 +421,7 @@ Partial Public Class main
     ''' voltage-drop and current tables as the cable selection works them out: the table value ×
     ''' length over 2000 for a single-phase loop, over 1000·√3 for three phases, shared by the
     ''' parallel runs. The row is the cable's table key for the circuit's method. A cable whose
-    ''' tables the program lacks keeps the values it has.
+    ''' tables the program lacks keeps the values it has. A board's feeder is worked out the same way.
     ''' </summary>
     Private Shared Sub _set_conductor_from_cable(element As element)
         If element.HideConductor OrElse element.IsSpareLocal OrElse element.s1 <= 0 Then Exit Sub
@@ -446,6 +446,8 @@ Partial Public Class main
         Dim div As Double = If(element.type = 3, 1000 * Math.Sqrt(3), 2000) * Math.Max(1, element.ParallelCables)
         element.R1 = CDbl(row(0)) * element.length / div
         element.X1 = If(row.Count > 1, CDbl(row(1)), 0) * element.length / div
+        ' A board's single-phase ways take the same conductor, as Part1 falls back to when none is set.
+        If TypeOf element Is db Then element.R1_1ph = element.R1 : element.X1_1ph = element.X1
         If ta IsNot Nothing AndAlso ta.ContainsKey(key) AndAlso IsNumeric(ta(key)) Then element.it = CDbl(ta(key))
     End Sub
 
