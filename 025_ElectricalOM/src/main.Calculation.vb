@@ -308,6 +308,14 @@ Partial Public Class main
 
         ' Fault levels at the end of the cable; a board's ways start from them.
         _set_fault_levels(element, board, If(board Is Nothing AndAlso parentDb IsNot Nothing, parentDb.Cmin, element.Cmin), lf)
+        ' The maximum fault the limiting devices from here to the supply let through, as the
+        ' supply's own figures are limited; with the menu's current limiting off, the fault itself.
+        Dim limiting As Boolean = ToolStripMenuItemCalcsUseCurrentLimiting.Checked
+        element.LimitedFaults_IscMax = _limited_fault(element, element.maxIsc, limiting, element.Has_LimitedFaults_IscMax)
+        If board IsNot Nothing Then
+            board.LimitedFaults_IscMax1ph = _limited_fault(board, board.MaxIsc1Ph, limiting, board.Has_LimitedFaults_IscMax1ph)
+            board.LimitedFaults_IscMaxPhPh = _limited_fault(board, board.MaxIscPhPh, limiting, board.Has_LimitedFaults_IscMaxPhPh)
+        End If
 
         If Not element.ExcludeFromChecks AndAlso element.IsActive Then
             If element.maxVoldDrop > 0 AndAlso Math.Abs(element.VD_TOTAL_Calcs) > element.maxVoldDrop Then
@@ -450,6 +458,13 @@ Partial Public Class main
         If TypeOf element Is db Then element.R1_1ph = element.R1 : element.X1_1ph = element.X1
         If ta IsNot Nothing AndAlso ta.ContainsKey(key) AndAlso IsNumeric(ta(key)) Then element.it = CDbl(ta(key))
     End Sub
+
+    ''' <summary>The rms fault the current-limiting devices up to the supply let through.</summary>
+    Private Shared Function _limited_fault(element As element, isc As Double, limiting As Boolean, ByRef limited As Boolean) As Double
+        limited = False
+        If Not limiting OrElse Not isc > 0 Then Return isc
+        Return getLimitedFault(element.ActiveSupply, element, CType(element, ElectricalOMCommon.Tree.TreeNode).Parent, isc, True, True, limited, False)
+    End Function
 
     ''' <summary>V / |R + jX·f|; 0 where the loop has no impedance.</summary>
     Private Shared Function _fault(v As Double, r As Double, x As Double, f As Double) As Double
