@@ -454,4 +454,102 @@ Public Class MainWindowJobTests
             End Sub)
     End Sub
 
+    ' Export, MobileEOM, All: the wizard taken through with its defaults and a file chosen; the file
+    ' holds the project's board and its circuits under the supply.
+    <Fact>
+    Public Sub MobileEomExportAllWritesTheBoardAndItsCircuits()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
+                Dim board = CType(net.ThreePhase.Parent, db)
+                Dim file = NewExportFile()
+                texts.AddRange(Exporting(Sub() Invoke(window, "AllToolStripMenuItem_Click", Member(window, "AllToolStripMenuItem"), EventArgs.Empty), file, board.cable, net.ThreePhase.cable, net.SinglePhase.cable))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("Error")), String.Join(vbLf, texts))
+                Assert.Contains("Message: Successful export of MobileEOM file", texts)
+                Dim origin = XDocument.Load(file).Root.Element("Origin")
+                Assert.Equal(net.Supply.Text, origin.Attribute("Description").Value)
+                Dim written = Assert.Single(origin.Elements("DB"))
+                Assert.Equal(board.Key, written.Attribute("ID").Value)
+                Assert.Equal({net.ThreePhase.Key, net.SinglePhase.Key}, written.Elements("FC").Select(Function(x) x.Attribute("ID").Value).ToArray())
+                ' The three-phase circuit on all three phases (L123), the single-phase one on L1.
+                Assert.Equal({CStr(CInt(MobileEOMFunctionsCommon.MobileEOMPhaseEnum.L123)), CStr(CInt(MobileEOMFunctionsCommon.MobileEOMPhaseEnum.L1))}, written.Elements("FC").Select(Function(x) x.Attribute("Phase").Value).ToArray())
+            End Sub)
+    End Sub
+
+    ' Export, MobileEOM, Selected, of a board whose cable the mobile app's list does not hold: the
+    ' export says so, naming the board with its supply, and writes the board with the default cable's
+    ' CPC type.
+    <Fact>
+    Public Sub MobileEomExportSelectedWarnsOfABoardsCableTheAppDoesNotList()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
+                Dim board = CType(net.ThreePhase.Parent, db)
+                Dim listed = {net.ThreePhase.cable, net.SinglePhase.cable, 0}
+                board.cable = listed.Max() + 1
+                net.Project.TreeView1.SelectedNode = board
+                Dim file = NewExportFile()
+                texts.AddRange(Exporting(Sub() Invoke(window, "SelectedToolStripMenuItem_Click", Member(window, "SelectedToolStripMenuItem"), EventArgs.Empty), file, listed))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("Error: Error exporting")), String.Join(vbLf, texts))
+                Assert.Contains("Error: Error during export. The cable of " & net.Supply.Text & " -> " & board.Description & " cannot be exported", String.Join(vbLf, texts))
+                Assert.Contains("Message: Successful export of MobileEOM file", texts)
+                Dim written = Assert.Single(XDocument.Load(file).Root.Element("Origin").Elements("DB"))
+                Assert.Equal(board.Key, written.Attribute("ID").Value)
+                Assert.Equal(CStr(CInt(Functions.CPCType.Separate)), written.Attribute("CPCTypeID").Value)
+            End Sub)
+    End Sub
+
+    Private Shared Function NewExportFile() As String
+        Return IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-meom-" & Guid.NewGuid().ToString("N"))).FullName, "Export.MobileEOM")
+    End Function
+
+    ''' <summary>
+    ''' The export run with the mobile app's cable list, which is not in the sources (README), published
+    ''' for the given cables as the program's "Gen cables list" writes it: each a single-core unarmoured
+    ''' cable with its one CPC type, a separate conductor. The wizard is taken on with Next to its end and
+    ''' Finish, the file chosen in the save dialog; the boxes' texts.
+    ''' </summary>
+    Private Shared Function Exporting(action As Action, file As String, ParamArray cables As Integer()) As List(Of String)
+        MobileEOMFunctions.dicCableID_CPCTypes = New Dictionary(Of String, List(Of String))
+        For Each c In cables
+            MobileEOMFunctions.dicCableID_CPCTypes(CStr(c)) = New List(Of String) From {CStr(CInt(Functions.CPCType.Separate))}
+        Next
+        MobileEOMFunctions.dicCPCID_Description = New Dictionary(Of String, String) From {{CStr(CInt(Functions.CPCType.Separate)), "Separate conductor"}}
+        Dim texts As New List(Of String)
+        Dim idle As EventHandler =
+            Sub(s, e)
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToList()
+                    If f.GetType().Name = "MessageBoxForm" Then
+                        texts.Add(f.Text & ": " & CStr(Member(f, "msgbox_text")))
+                        f.Close()
+                    ElseIf f.GetType().Name = "UnhandleExceptionMessage" Then
+                        texts.Add("Unhandled: " & Member(f, "exeption").ToString())
+                        f.Close()
+                    ElseIf TypeOf f Is Global.ElectricalOM.MobileEOMExportWizard Then
+                        Dim buttons = Ctl(Of Control)(f, "WizardControl1").Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().ToList()
+                        For i = 1 To 10
+                            If f.DialogResult = DialogResult.OK Then Exit For
+                            Dim finish = buttons.Single(Function(b) b.Text = "Finish")
+                            If finish.Visible Then finish.PerformClick() Else buttons.Single(Function(b) b.Text = "Next >").PerformClick()
+                        Next
+                    ElseIf Not TypeOf f Is Global.ElectricalOM.mainform AndAlso Not TypeOf f Is Global.ElectricalOM.main Then
+                        ChooseFile(f, file)
+                    End If
+                Next
+            End Sub
+        AddHandler Application.Idle, idle
+        Try
+            action()
+        Finally
+            RemoveHandler Application.Idle, idle
+            MobileEOMFunctions.dicCableID_CPCTypes = Nothing
+            MobileEOMFunctions.dicCPCID_Description = Nothing
+        End Try
+        Return texts
+    End Function
+
 End Class

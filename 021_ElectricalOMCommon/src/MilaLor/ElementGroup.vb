@@ -158,7 +158,7 @@ Partial Public Class element
             If forGrid Then
                 Return getDescriptionForGrid()
             Else
-                Return CType(ParentForSchedules(), db).Description & " -> " & Description
+                Return If(TypeOf ParentForSchedules() Is db, CType(ParentForSchedules(), db).Description, ParentForSchedules().Text) & " -> " & Description
             End If
         Else
             Return Description
