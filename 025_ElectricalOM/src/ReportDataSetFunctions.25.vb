@@ -12,7 +12,7 @@ Partial Module ReportDataSetFunctions
     ''' </summary>
     Public Sub AddAnalyticalCalculationRow(ByVal DBparent As Tree.TreeNode, ByVal element As element, ByVal data As AnalyticalCalculationsDataSet, ByVal supply As ElectricalOMCommon.supply, ByVal new_main As main, ByRef next_way As Double, doWays As Boolean, allowOnlyElement As Boolean)
         If Not allowOnlyElement AndAlso element.SkipReport(new_main.ProjectData.ExcludeExisting) Then Exit Sub
-        If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Way Then Exit Sub
+        If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Spare Then Exit Sub
         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso element.kind = "1000" Then
             Exit Sub
         End If

@@ -273,6 +273,7 @@ Partial Public Class main
         element.VD_L1_SUPPLY_REPORT = supplyVD(0) : element.VD_L2_SUPPLY_REPORT = supplyVD(1) : element.VD_L3_SUPPLY_REPORT = supplyVD(2)
         element.vd_L1_per = supplyVD(0) + circuitVD(0) : element.vd_L2_per = supplyVD(1) + circuitVD(1) : element.vd_L3_per = supplyVD(2) + circuitVD(2)
         element.VD_L1_TOTAL_REPORT = element.vd_L1_per : element.VD_L2_TOTAL_REPORT = element.vd_L2_per : element.VD_L3_TOTAL_REPORT = element.vd_L3_per
+        element.IB_REPORT = myRound(element.Ib, 2) : element.PF_REPORT = If(board Is Nothing, element.pf, board.PF_L1)
         element.vold_drop = element.VD_TOTAL_Calcs
 
         Dim sup As supply = element.ActiveSupply

@@ -70,7 +70,7 @@ Public Class ReportJobTests
                                   "Short circuit evaluation", "Conductor energy losses", "Consumption kWh_year",
                                   "Cables schedule", "Cables schedule (#2)", "Cables schedule with volt drop", "Cables schedule with protective device settings",
                                   "Selectivity study results", "Selectivity  study analysis", "Selectivity study analysis (Overcurrent)",
-                                  "Protective devices commissioning", "Warnings", "Voltage drop analysis", "Zs - Earth fault loop impedance", "Brief calculations"}
+                                  "Protective devices commissioning", "Warnings", "Voltage drop analysis", "Zs - Earth fault loop impedance", "Brief calculations", "Analytical calculations"}
                     Dim body = PdfText(files(name), 3, 0)
                     For Each circuit In {"DB1", "FC1", "FC2"}
                         Assert.True(body.Contains(circuit), name & " lacks " & circuit & ":" & vbLf & body)
@@ -85,6 +85,12 @@ Public Class ReportJobTests
                     Dim body = PdfText(files(name), 3, 0)
                     Assert.True(body.Contains(name & " report"), name & " lacks its title:" & vbLf & body)
                     If Not name.StartsWith("IT System") AndAlso Not name.StartsWith("Equipment Type") AndAlso name <> "Connected loads analysis" Then Assert.True(body.Contains("DB1"), name & " lacks DB1:" & vbLf & body)
+                Next
+                ' The circuits' rows carry the design current the calculation gave them.
+                For Each name In {"Voltage drop analysis", "Analytical calculations"}
+                    Dim body = PdfText(files(name), 3, 0)
+                    Assert.Matches("FC1\s+\S.*?\s" & Text.RegularExpressions.Regex.Escape(CStr(Math.Round(net.ThreePhase.Ib, 2))) & "\s", body)
+                    Assert.Matches("FC2\s+\S.*?\s" & Text.RegularExpressions.Regex.Escape(CStr(Math.Round(net.SinglePhase.Ib, 2))) & "\s", body)
                 Next
                 Assert.Matches("DB1 \[Sub-Circuits\]\s+5\.8", PdfText(files("Maximum demand"), 3, 0))
                 Assert.Contains("Circuit notes", PdfText(files("Circuit notes"), 3, 0))
