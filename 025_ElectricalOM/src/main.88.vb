@@ -251,15 +251,13 @@ Partial Public Class main
                 vColor = Color.Black.ToArgb
                 ' With no template picked, the tag name is empty, which clears the equipment tag
                 ' on every target.
-                If f.TreeView1.SelectedNode Is Nothing Then
+                ' The dialog keeps the picked type as "name|colour" at OK, for reading once it closed.
+                Dim taken As String = f.SelectedEquipmentTag()
+                If taken.Length = 0 Then
                     name_ = ""
                 Else
-                    name_ = f.TreeView1.SelectedNode.Tag.Attribute("Name").Value
-                    If f.TreeView1.SelectedNode.Tag.Attribute("Color") IsNot Nothing Then
-                        vColor = f.TreeView1.SelectedNode.Tag.Attribute("Color").Value
-                    Else
-                        vColor = Color.Black.ToArgb
-                    End If
+                    name_ = taken.Split("|"c)(0)
+                    vColor = taken.Split("|"c)(1)
                 End If
 
                 Dim rulet As New List(Of TreeNode)
@@ -298,9 +296,9 @@ Partial Public Class main
                     ' Reloads the open editor so it shows the new tag.
                     If TreeView1.SelectedNode IsNot Nothing Then
                         If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DBcircuit Then
-                            _DBCircuitEditor1.Dialog1_Load()
+                            DBCircuitEditor1.Dialog1_Load()
                         ElseIf TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.FinalCircuit Then
-                            _FinalCircuitEditor1.Dialog1_Load()
+                            FinalCircuitEditor1.Dialog1_Load()
                         End If
                     End If
                     _schematics_control.ActiveDoc.Redraw(True)

@@ -249,6 +249,113 @@ Public Class SettingsJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Equipment types: a type made in the templates dialog (the Equipment type item) and given to two
+    ''' sub-boards; "Clone ways having the same tag" on the first gives the second its circuits.
+    ''' </summary>
+    <Fact>
+    Public Sub CloneWaysGivesTheBoardOfTheSameEquipmentTypeTheSameCircuits()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                ' Two boards on ways of the first board, the first of them with a circuit.
+                Dim main = CType(net.SinglePhase.Parent, db)
+                For i = 1 To 2
+                    project.TreeView1.SelectedNode = main
+                    Click(project, "TPNToolStripMenuItem_Click", "TPNToolStripMenuItem", texts)
+                Next
+                Dim boards = main.Nodes.OfType(Of db)().ToList()
+                Assert.Equal(2, boards.Count)
+                Dim first = boards(0), second = boards(1)
+                project.TreeView1.SelectedNode = first
+                Click(project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
+                Dim file = Directories.Dir.EquipmentTagTypes.ToString() & "eqt.dat"
+                IO.File.Delete(file)
+                Try
+                    Dim tag = Sub(board As db, choose As Action(Of Form))
+                                  project.TreeView1.SelectedNode = board
+                                  texts.AddRange(Driving(
+                                      Sub() Menu(project, "ΕίδοςΕξοπλυσμούToolStripMenuItem_Click", "ΕίδοςΕξοπλυσμούToolStripMenuItem"),
+                                      Sub(f As EquipmentTagTemplates)
+                                          choose(f)
+                                          f.BeginInvoke(New Action(Sub() Ctl(Of Button)(f, "OK_Button").PerformClick()))
+                                      End Sub))
+                              End Sub
+                    ' A category and its type added for the first board, the saved type chosen for the second.
+                    tag(first, Sub(f)
+                                   Ctl(Of ToolStripButton)(f, "ToolStripButtonAddCatogory").PerformClick()
+                                   Ctl(Of ToolStripButton)(f, "ToolStripButtonAddDensity").PerformClick()
+                               End Sub)
+                    tag(second, Sub(f)
+                                    Dim tree = Ctl(Of TreeView)(f, "TreeView1")
+                                    tree.SelectedNode = tree.Nodes(0).Nodes(0)
+                                End Sub)
+                    Assert.True(texts.Count = 0, String.Join(vbLf, texts))
+                    Assert.Equal({"Equipment", "Equipment"}, {first.EqTag, second.EqTag})
+                    Assert.Empty(second.Nodes.OfType(Of element)().Where(Function(x) Not TypeOf x Is spare))
+
+                    project.TreeView1.SelectedNode = first
+                    texts.AddRange(Driving(Of Form)(Sub() Invoke(project, "CloneWaysToSameEquipmentTagToolStripMenuItem_Click", Member(project, "CloneWaysHavingTheSameTagToolStripMenuItem"), EventArgs.Empty)))
+                    Assert.Equal({"Message: Continue Clone ways to 1 elements with Equipment type: Equipment ? Please confirm"}, texts)
+                    Dim circuits = Function(b As db) b.Nodes.OfType(Of element)().Where(Function(x) Not TypeOf x Is spare).Select(Function(x) x.Description & " " & x.watt).ToList()
+                    Assert.Equal(circuits(first), circuits(second))
+                    Assert.Equal(1, circuits(second).Count)
+                Finally
+                    IO.File.Delete(file)
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The property grid of the circuit selected in the tree: a length typed there is the circuit's,
+    ''' recalculated with; the Edit item then opens the circuit's editor showing it.
+    ''' </summary>
+    <Fact>
+    Public Sub LengthTypedInThePropertyGridIsTheCircuitsAndItsEditorShowsIt()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim circuit = net.SinglePhase
+                project.TreeView1.SelectedNode = circuit
+                Dim grid = CType(Member(project, "PropertyGrid"), PropertyGrid)
+                ' The grid's rows for the circuit: those the program lists for a final circuit.
+                Dim root = grid.SelectedGridItem
+                While root.Parent IsNot Nothing : root = root.Parent : End While
+                Dim rows As New List(Of GridItem)
+                Dim walk As Action(Of GridItem) = Sub(g)
+                                                      rows.Add(g)
+                                                      For Each c As GridItem In g.GridItems : walk(c) : Next
+                                                  End Sub
+                walk(root)
+                Dim names = rows.Where(Function(r) r.PropertyDescriptor IsNot Nothing).Select(Function(r) r.PropertyDescriptor.Name).ToList()
+                Assert.Contains("InfoIb", names)
+                Assert.DoesNotContain("WpProp", names)
+                Dim length = rows.Single(Function(r) r.PropertyDescriptor IsNot Nothing AndAlso r.PropertyDescriptor.Name = "LengthForPropertyGrid").PropertyDescriptor
+                ' A cable of the catalogue with its tables, as the cable selection leaves it.
+                circuit.cable_code = "FG7R/S/Cu"
+                circuit._MethodCode = "A1_16"
+                circuit.s1 = 1.5
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                Dim vd = circuit.VD_L1_CIRCUIT_REPORT
+                Dim before = circuit.length
+                texts.AddRange(Driving(Of Form)(Sub() length.SetValue(circuit, "40 m")))
+                Assert.True(texts.Count = 0, String.Join(vbLf, texts))
+                Assert.Equal(40, circuit.length, 6)
+                Assert.Equal("40 m", length.GetValue(circuit))
+                Assert.Equal(vd * 40 / before, circuit.VD_L1_CIRCUIT_REPORT, 6)
+
+                texts.AddRange(Driving(Of Form)(Sub() Menu(project, "ToolStripMenuItem2_Click", "ToolStripMenuItem2")))
+                Assert.True(texts.Count = 0, String.Join(vbLf, texts))
+                Assert.Same(Member(project, "TabPageCircuitEdit"), Ctl(Of TabControl)(project, "TabControl2").SelectedTab)
+                Assert.Same(circuit, project.FinalCircuitEditor1.this)
+                Assert.Equal("40", Ctl(Of TextBox)(project.FinalCircuitEditor1, "TextBox4").Text)
+            End Sub)
+    End Sub
+
     ''' <summary>The project window's handler of the menu item, called as the item's click calls it.</summary>
     Private Shared Sub Menu(project As Global.ElectricalOM.main, handler As String, item As String)
         Invoke(project, handler, Member(project, item), EventArgs.Empty)
