@@ -356,6 +356,49 @@ Public Class SettingsJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The Libraries menu's busbar trunking editor: a manufacturer, its family and a 630 A busbar
+    ''' added and saved go to its catalogue file (c:\tmp\busbars.xml, here under the working folder).
+    ''' </summary>
+    <Fact>
+    Public Sub BusbarAddedInTheTrunkingLibraryIsSaved()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "eom-busbars-" & Guid.NewGuid().ToString("N"))
+                IO.Directory.CreateDirectory(IO.Path.Combine(folder, "c:", "tmp"))
+                Dim previous = Environment.CurrentDirectory
+                Environment.CurrentDirectory = folder
+                Try
+                    texts.AddRange(Driving(
+                        Sub() Menu(net.Project, "BTSToolStripMenuItem_Click", "BTSToolStripMenuItem"),
+                        Sub(f As BusbarsEditor)
+                            Dim tree = Ctl(Of TreeView)(f, "TreeView1")
+                            Dim add = Sub(item As String)
+                                          Ctl(Of ToolStripMenuItem)(f, item).PerformClick()
+                                          Dim nodes = If(tree.SelectedNode Is Nothing, tree.Nodes, tree.SelectedNode.Nodes)
+                                          tree.SelectedNode = nodes(nodes.Count - 1)
+                                      End Sub
+                            add("ManufactureToolStripMenuItem")
+                            Ctl(Of TextBox)(f, "TextBoxModel").Text = "Acme"
+                            add("BasbarFamelyToolStripMenuItem")
+                            add("BasbarToolStripMenuItem")
+                            Ctl(Of NumericUpDown)(f, "NumericUpDownRating").Value = 630
+                            Ctl(Of ToolStripButton)(f, "ToolStripButtonSave").PerformClick()
+                            f.BeginInvoke(New Action(AddressOf f.Close))
+                        End Sub))
+                    Assert.Equal({"Message: Save completed"}, texts)
+                    Dim saved = XElement.Load(IO.Path.Combine(folder, "c:", "tmp", "busbars.xml"))
+                    Dim maker = Assert.Single(saved.Elements("Manufacture"))
+                    Assert.Equal("Acme", maker.@Description)
+                    Assert.Equal("630", maker.Element("Famely").Element("Busbar").@Rating)
+                Finally
+                    Environment.CurrentDirectory = previous
+                End Try
+            End Sub)
+    End Sub
+
     ''' <summary>The project window's handler of the menu item, called as the item's click calls it.</summary>
     Private Shared Sub Menu(project As Global.ElectricalOM.main, handler As String, item As String)
         Invoke(project, handler, Member(project, item), EventArgs.Empty)
