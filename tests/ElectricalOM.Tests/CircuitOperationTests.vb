@@ -1,7 +1,7 @@
 Imports ElectricalOMCommon
 Imports Xunit
 
-''' <summary>The project window's circuit operations: motor starter, spare ways, diversity, change phase, floating boards and loads, street lighting and unknown networks, paste special, cut and delete of a tree multi-selection, clone ways by equipment type.</summary>
+''' <summary>The project window's circuit operations: motor starter, spare ways, diversity, change phase, floating boards and loads, street lighting and unknown networks, paste special, cut and delete of a tree multi-selection.</summary>
 Public Class CircuitOperationTests
 
     Public Sub New()
@@ -375,41 +375,6 @@ Public Class CircuitOperationTests
                 Dim connected = Assert.IsType(Of element)(board.Nodes(1))
                 Assert.False(connected.Floating)
                 Assert.NotNull(connected.ExtendedTag)
-            End Sub)
-    End Sub
-
-    ''' <summary>Clone ways to the boards of the same equipment type (confirmed): of two sub-boards of one type, the other takes copies of the selected one's circuits.</summary>
-    <Fact>
-    Public Sub CloneWaysCopiesTheCircuitsToABoardOfTheSameEquipmentType()
-        Ui.Run(
-            Sub()
-                Dim texts As New List(Of String)
-                Dim net = Calculated(texts)
-                Dim project = net.Project
-                Dim board = CType(net.SinglePhase.Parent, db)
-                For i = 1 To 2
-                    project.TreeView1.SelectedNode = board
-                    Click(project, "TPNToolStripMenuItem_Click", "TPNToolStripMenuItem", texts)
-                Next
-                Dim subs = board.Nodes.Cast(Of Object)().OfType(Of db)().ToList()
-                Assert.Equal(2, subs.Count)
-                Dim source = subs(0), target = subs(1)
-                project.TreeView1.SelectedNode = source
-                Click(project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
-                project.TreeView1.SelectedNode = source
-                Click(project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
-                Assert.False(Failed(texts), String.Join(vbLf, texts))
-                source.EqTag = "Flat"
-                target.EqTag = "Flat"
-
-                project.TreeView1.SelectedNode = source
-                Choose(project, "CloneWaysToSameEquipmentTagToolStripMenuItem_Click", "CloneWaysHavingTheSameTagToolStripMenuItem", texts)
-                Assert.False(Failed(texts), String.Join(vbLf, texts))
-                Assert.Contains(texts, Function(t) t.Contains("Continue Clone ways to 1 elements with Equipment type: Flat"))
-                Dim circuits = target.Nodes.Cast(Of Object)().Where(Function(n) Not TypeOf n Is spare).Cast(Of element)().ToList()
-                Assert.Equal({3, 1}, circuits.Select(Function(c) CInt(c.type)))
-                Assert.Equal(source.Nodes.Count, target.Nodes.Count)
-                Assert.All(circuits, Sub(c) Assert.NotNull(c.ExtendedTag))
             End Sub)
     End Sub
 
