@@ -2,7 +2,7 @@ Imports ElectricalOMCommon
 Imports MiviTro.Professional.vdPrimaries
 Imports Xunit
 
-''' <summary>The project window's other schematic jobs: page history, reorder and paper, layout modes, labels, drawing mode, board pages, resize, operation sequence and export.</summary>
+''' <summary>The project window's other schematic jobs: page history, reorder and paper, layout modes, labels, drawing mode, board pages, resize, operation sequence, default symbols, print and export.</summary>
 Public Class SchematicJobTests
 
     Public Sub New()
@@ -270,6 +270,62 @@ Public Class SchematicJobTests
                 NoErrors(texts)
                 Assert.True(IO.File.Exists(path), String.Join(vbLf, texts))
                 IO.File.Delete(path)
+            End Sub)
+    End Sub
+
+    ''' <summary>Default symbols: another symbol chosen for MCBs is taken by the devices already drawn.</summary>
+    <Fact>
+    Public Sub DefaultSymbolIsTakenByTheDrawnDevices()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim kind = Function() CStr(Member(Member(net.ThreePhase, "_tmp_device_symbol_for_propery"), "_kind"))
+                Assert.Equal("MCB", kind())
+                texts.AddRange(Answering(Of Form)(
+                    Sub() Invoke(project, "ToolStripButtonDefaultSymbols_Click", Member(project, "ToolStripButtonDefaultSymbols"), EventArgs.Empty),
+                    Sub(f)
+                        Dim all = AllControls(f)
+                        Dim i = all.OfType(Of Label)().ToList().FindIndex(Function(l) l.Text = "MCB")
+                        all.OfType(Of ComboBox)()(i).Text = "Fuse"
+                        f.AcceptButton.PerformClick()
+                    End Sub))
+                NoErrors(texts)
+                Assert.Equal("Fuse", kind())
+            End Sub)
+    End Sub
+
+    ''' <summary>The schematic print button: refused while no licence method runs.</summary>
+    <Fact>
+    Public Sub PrintIsRefused()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project = BuildNetwork(texts).Project
+                Click(project, "ToolStripButtonPrintVDF_Click", "ToolStripButtonPrintVDF", texts)
+                Assert.Contains(texts, Function(t) t.Contains("License restriction. Action denied."))
+                Assert.False(project._schematics_control.UnderPrintCommand)
+            End Sub)
+    End Sub
+
+    ''' <summary>Print page: the shown page is written to a PDF and previewed.</summary>
+    <Fact>
+    Public Sub PrintPagePreviewsThePage()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project = BuildNetwork(texts).Project
+                Dim file As String = Nothing
+                texts.AddRange(Answering(Of ReportViewerPdf)(
+                    Sub() Invoke(project, "ToolStripButtonPrintPage_Click", Member(project, "ToolStripButtonPrintPage"), EventArgs.Empty),
+                    Sub(f)
+                        file = CStr(Member(f, "reportFile"))
+                        f.Close()
+                    End Sub))
+                NoErrors(texts)
+                Assert.NotNull(file)
+                Assert.StartsWith("%PDF", IO.File.ReadAllText(file).Substring(0, 4))
             End Sub)
     End Sub
 
