@@ -3,24 +3,31 @@ Imports Xunit
 
 ''' <summary>The project window's circuit operations: motor starter, spare ways, diversity, change phase, floating boards and loads, street lighting and unknown networks, paste special, cut and delete of a tree multi-selection.</summary>
 Public Class CircuitOperationTests
+    Implements IDisposable
+
+    Private ReadOnly _fixtureTypes As String
 
     Public Sub New()
         ProgramData.Prepare()
         ProgramData.PrepareFrames()
         PublishDeviceLibrary()
         WriteCircuitTypes()
+        _fixtureTypes = IO.File.ReadAllText(GlobalData.FileFinalCircuitTypes)
         WriteKindZeroTypes()
     End Sub
 
-    Private Shared _kindZero As Boolean
+    ''' <summary>The fixture's circuit types back for the other classes' tests.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        IO.File.WriteAllText(GlobalData.FileFinalCircuitTypes, _fixtureTypes)
+        GlobalData.ReloadFinalCircuitTypes()
+    End Sub
 
     ''' <summary>
     ''' The installer's circuit types hold kind "0" for both phase counts: the three-phase motor a
     ''' motor starter's circuit takes, and the single-phase lighting kind a circuit changed to one
-    ''' phase falls back to. The tests add the two beside the fixture's types, once a run. Values made up.
+    ''' phase falls back to. Each test adds the two beside the fixture's types. Values made up.
     ''' </summary>
     Private Shared Sub WriteKindZeroTypes()
-        If _kindZero Then Return
         Dim file = XElement.Load(GlobalData.FileFinalCircuitTypes)
         Dim motor As New Data.FinalCircuits.FinalCircuitType(3) With {.ID = "0", .DescriptionEn = "Motor 3Ph", .Watt = 3000, .PF = 0.85,
             .DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Motors}
@@ -29,7 +36,6 @@ Public Class CircuitOperationTests
         file.Add(motor.XElement, lighting.XElement)
         file.Save(GlobalData.FileFinalCircuitTypes)
         GlobalData.ReloadFinalCircuitTypes()
-        _kindZero = True
     End Sub
 
     ''' <summary>
