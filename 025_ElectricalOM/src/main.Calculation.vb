@@ -244,18 +244,19 @@ Partial Public Class main
         Dim lf As Double = If(board Is Nothing, SetLengthFactor(element), element.LengthFactor)
         Dim loopFactor As Double = If(element.type = 1, 2, 1)
         Dim shares() As Double = If(board Is Nothing, _line_shares(element), New Double() {1, 1, 1})
+        ' With the calculations menu's "voltage drop by the overload level of the device" a
+        ' distribution circuit carries its device's effective rating on each line, as its report rows show.
+        Dim ratedIb As Double = -1
+        If board IsNot Nothing AndAlso ΠτώσηΤάσηςΣταΚυκλώματαΔιανομηςΜεΒάσηΤοΕπίπεδοΥπερφόρτωσηςΤουΜέσουΠροστασίαςToolStripMenuItem.Checked AndAlso board.Inn > 0 Then
+            Dim voltStep As Double = board.VoltageStepForFaultLevel
+            ratedIb = board.getInnEffective(board.Inn, board, voltStep, Nothing)
+        End If
         Dim circuitVD(2), supplyVD(2) As Double
         For n As Integer = 0 To 2
             Dim ib As Double
             Dim cosf As Double
             If board IsNot Nothing Then
-                ib = If(n = 0, board.IB_L1, If(n = 1, board.IB_L2, board.IB_L3))
-                ' With the calculations menu's "voltage drop by the overload level of the device"
-                ' a distribution circuit carries its device's effective rating, as its report rows show.
-                If ΠτώσηΤάσηςΣταΚυκλώματαΔιανομηςΜεΒάσηΤοΕπίπεδοΥπερφόρτωσηςΤουΜέσουΠροστασίαςToolStripMenuItem.Checked AndAlso board.Inn > 0 Then
-                    Dim voltStep As Double = board.VoltageStepForFaultLevel
-                    ib = board.getInnEffective(board.Inn, board, voltStep, Nothing)
-                End If
+                ib = If(ratedIb >= 0, ratedIb, If(n = 0, board.IB_L1, If(n = 1, board.IB_L2, board.IB_L3)))
                 cosf = If(n = 0, board.PF_L1, If(n = 1, board.PF_L2, board.PF_L3))
             Else
                 ib = If(shares(n) > 0, element.Ib, 0)
@@ -435,21 +436,18 @@ Partial Public Class main
     Private Shared Sub _set_conductor_from_cable(element As element)
         If element.HideConductor OrElse element.IsSpareLocal OrElse element.s1 <= 0 Then Exit Sub
         ' Boards are calculated on several threads; the cable and its tables go through shared caches.
-        Dim cable As Hashtable
+        Dim cable, tv, ta As Hashtable
         SyncLock ElectricalOMCommon.Electrical2OMeditionFunctions.tables
             cable = ElectricalOMCommon.Electrical2OMeditionFunctions.getCable(element.cable_code)
+            If cable Is Nothing OrElse cable("table_V") Is Nothing OrElse TypeOf cable("methods") IsNot String() Then Exit Sub
+            tv = load_data_tables.getTableOfCable(CStr(cable("table_V")))
+            ta = If(cable("table_A") Is Nothing, Nothing, load_data_tables.getTableOfCable(CStr(cable("table_A"))))
         End SyncLock
-        If cable Is Nothing OrElse cable("table_V") Is Nothing OrElse TypeOf cable("methods") IsNot String() Then Exit Sub
         Dim methodCodes As String() = CType(cable("methods"), String())
         Dim index As Integer = Array.IndexOf(methodCodes, element._MethodCode)
         If index < 0 Then index = Array.IndexOf(methodCodes, element.install_method_code)
         Dim keys As String() = TryCast(cable(If(element.type = 3, "methods_table", "methods_table1ph")), String())
         Dim key As String = If(keys IsNot Nothing AndAlso index >= 0 AndAlso index < keys.Length, keys(index), element.install_method_code) & "/" & element.s1
-        Dim tv, ta As Hashtable
-        SyncLock ElectricalOMCommon.Electrical2OMeditionFunctions.tables
-            tv = load_data_tables.getTableOfCable(CStr(cable("table_V")))
-            ta = If(cable("table_A") Is Nothing, Nothing, load_data_tables.getTableOfCable(CStr(cable("table_A"))))
-        End SyncLock
         If tv Is Nothing OrElse Not tv.ContainsKey(key) Then Exit Sub
         Dim row As IList = CType(tv(key), IList)
         Dim div As Double = If(element.type = 3, 1000 * Math.Sqrt(3), 2000) * Math.Max(1, element.ParallelCables)
