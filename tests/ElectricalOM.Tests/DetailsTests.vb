@@ -324,11 +324,6 @@ Public Class DetailsTests
             End Sub)
     End Sub
 
-    Private Shared Sub SetLicence(method As String)
-        Dim field = ProgramType("InitVariables").GetField("LicenseMethodRunning", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
-        field.SetValue(Nothing, [Enum].Parse(field.FieldType, method))
-    End Sub
-
     ''' <summary>
     ''' BuildNetwork's network in a project window whose licence carries the arc flash module: the
     ''' state an activated education licence leaves (licence method Licensed, edition EDUCATION), set

@@ -114,6 +114,12 @@ Friend Module Registered
         Return window
     End Function
 
+    ''' <summary>The licence method the program's start left running (the name of a LicenseMethod value).</summary>
+    Sub SetLicence(method As String)
+        Dim field = ProgramType("InitVariables").GetField("LicenseMethodRunning", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
+        field.SetValue(Nothing, [Enum].Parse(field.FieldType, method))
+    End Sub
+
     ''' <summary>The project window the main window opens at its start.</summary>
     Function OpenProject() As Global.ElectricalOM.main
         Dim window = OpenMainWindow()

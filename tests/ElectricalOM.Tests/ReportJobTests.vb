@@ -144,12 +144,6 @@ Public Class ReportJobTests
         Next
     End Function
 
-    ''' <summary>Sets the licence method the licence check leaves (Licensed after an activation).</summary>
-    Private Shared Sub SetLicence(method As String)
-        Dim field = ProgramType("InitVariables").GetField("LicenseMethodRunning", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
-        field.SetValue(Nothing, [Enum].Parse(field.FieldType, method))
-    End Sub
-
     ''' <summary>The text of the pages first to last (0: to the end).</summary>
     Private Shared Function PdfText(file As String, first As Integer, last As Integer) As String
         Return Run("pdftotext", "-f " & first & If(last > 0, " -l " & last, "") & " -layout """ & file & """ -")

@@ -194,11 +194,6 @@ Public Class ReportTests
     End Function
 
     ''' <summary>Sets the licence method the licence check leaves (Licensed after an activation; NotSet without).</summary>
-    Private Shared Sub SetLicence(method As String)
-        Dim field = ProgramType("InitVariables").GetField("LicenseMethodRunning", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
-        field.SetValue(Nothing, [Enum].Parse(field.FieldType, method))
-    End Sub
-
     Private Shared Function PdfText(file As String, Optional page As Integer = 0) As String
         Return Run("pdftotext", If(page > 0, "-f " & page & " -l " & page & " ", "") & "-layout """ & Local(file) & """ -")
     End Function
