@@ -74,9 +74,9 @@ Partial Public Class main
             Dim xdoc = XDocument.Load(ProjectData.Revit_LinkPath & IO.Path.DirectorySeparatorChar & "rvt_eom.xml")
 
             Dim ID As String = tt.Rvt_Key
-            ' Every elementOM entry must have a Rvt_Key child, or reading its Value throws.
+            ' The export carries each element's Revit id in its rvt_id attribute (the board's Rvt_Key).
             Dim query As IEnumerable(Of XElement) = xdoc.Root _
-                          .Descendants("elementOM").Where(Function(xel) xel.Element("Rvt_Key").Value = ID).Select(Function(xel) xel)
+                          .Descendants("elementOM").Where(Function(xel) xel.@rvt_id = ID).Select(Function(xel) xel)
             Dim no_kids As Boolean = True
             ' Only the first entry with a matching key is imported. Later entries with the same
             ' key are ignored.
