@@ -49,6 +49,53 @@ Public Class CableListJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Busbar trunking sections numbered from the Operations menu: a BTS inserted under the supply
+    ''' gets two sections from its tree menu's "Add new BTS section" (BTS functions), and the
+    ''' numbering dialog, with its prefixes and start number, names them in order.
+    ''' </summary>
+    <Fact>
+    Public Sub SectionsAddedToABusbarTrunkingAreNumberedInOrder()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                Dim supply As supply = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                texts.AddRange(Answering(Of Form)(Sub() supply = Registered.InsertSupply(project), Nothing))
+                project.TreeView1.SelectedNode = supply
+                Click(project, "SB3PhNToolStripMenuItem_Click", "BTS3phToolStripMenuItem", texts)
+                Dim bts = supply.Nodes.OfType(Of db)().Single(Function(b) b.BusBarTrunkingSystem)
+                For i = 1 To 2
+                    project.TreeView1.SelectedNode = bts
+                    Dim at = bts.Bounds
+                    texts.AddRange(Answering(Of Form)(
+                        Sub()
+                            Invoke(project, "TreeView1_RIGHTCLICK", project.TreeView1, New MouseEventArgs(MouseButtons.Right, 1, at.X + 2, at.Y + 2, 0))
+                            Dim functions = Ctl(Of ContextMenuStrip)(project, "ContextMenuStrip1").Items.OfType(Of ToolStripMenuItem)().Single(Function(x) x.Text = "BTS functions")
+                            functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(x) x.Text = "Add new BTS section").PerformClick()
+                        End Sub, Nothing))
+                Next
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+                Dim sections = bts.Nodes.OfType(Of db)().ToList()
+                Assert.Equal(2, sections.Count)
+                Assert.All(sections, Sub(s) Assert.True(s.BusBarTrunkingSection))
+
+                project.TreeView1.SelectedNode = bts
+                texts.AddRange(Answering(Of Global.ElectricalOM.BTSNumbering)(
+                    Sub() Invoke(project, "ToolStripMenuItemAutoSectionsNumberting_Click", Member(project, "ToolStripMenuItemAutoSectionsNumberting"), EventArgs.Empty),
+                    Sub(f)
+                        Ctl(Of TextBox)(f, "TextBoxEx1").Text = "BB"
+                        Ctl(Of TextBox)(f, "TextBoxEx2").Text = "S"
+                        Ctl(Of NumericUpDown)(f, "NumericUpDown1").Value = 1
+                        f.BeginInvoke(New Action(Sub() Ctl(Of Button)(f, "OK_Button").PerformClick()))
+                    End Sub))
+                Assert.Equal({"Message: Done!"}, texts)
+                Assert.Equal({"BB", "BB"}, sections.Select(Function(s) s.PlanPrefix))
+                Assert.Equal({"S01", "S02"}, sections.Select(Function(s) s.DescriptionNoPrefix))
+            End Sub)
+    End Sub
+
     ''' <summary>A board with a circuit and a sub-board with its circuit, as the Revit browser's export writes them.</summary>
     Private Shared Function RevitBoard() As XElement
         Return <elementOM id="1015" isSpare="False" isSpace="False" startSlot="" txt="DB1" isPanel="True" FamilyInstanceId="1015" MaxWays="0" level="" poles="3" ph_label="L1L2L3" rvt_id="1020" length="9.144" volts="230" true_load="3600" true_load_a="1200" true_load_b="1200" true_load_c="1200" apparent_load="4000" apparent_load_a="1333.3333333333333" apparent_load_b="1333.3333333333333" apparent_load_c="1333.3333333333333" apparent_current="10.0408742467761" apparent_current_a="10.0408742467761" apparent_current_b="10.0408742467761" apparent_current_c="10.0408742467761" pf="0.9" rating="20" num="1" system_type="PowerCircuit" load_class="" load_name="DB1" EOM_ATS="" EOM_Kind="0:0" EOM_Kind_Source="" EOM_supplied_by_source="False" txt_sys="DB1">
