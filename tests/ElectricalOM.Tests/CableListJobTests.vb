@@ -96,6 +96,41 @@ Public Class CableListJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Sync from Revit again after a circuit was renamed in the Revit model: the project's board
+    ''' is read again from the export and its circuit takes the new name.
+    ''' </summary>
+    <Fact>
+    Public Sub SyncAgainTakesTheCircuitRenamedInRevit()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                texts.AddRange(Answering(Of Form)(Sub() Registered.InsertSupply(project), Nothing))
+                ' The state a licence with the Revit link leaves (main window's licence loop).
+                SetMember(project, "RevitAddInEnabled", True)
+                GlobalData.RevitEnabled = True
+                Try
+                    Dim link = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-resync-" & Guid.NewGuid().ToString("N"))).FullName
+                    project.ProjectData.Revit_LinkPath = link
+                    Dim export = RevitBoard()
+                    export.Elements("elementOM").Single(Function(x) x.@rvt_id = "1030").Remove()
+                    export.Save(IO.Path.Combine(link, "rvt_eom.xml"))
+                    texts.AddRange(Confirming(Sub() Invoke(project, "SyncToolStripMenuItem_Click", Member(project, "SyncToolStripMenuItem"), EventArgs.Empty)))
+                    export.Elements("elementOM").Single(Function(x) x.@rvt_id = "1021").SetAttributeValue("load_name", "LED 40W")
+                    export.Save(IO.Path.Combine(link, "rvt_eom.xml"))
+                    texts.AddRange(Confirming(Sub() Invoke(project, "SyncToolStripMenuItem_Click", Member(project, "SyncToolStripMenuItem"), EventArgs.Empty)))
+                    Assert.Equal({"Warning: Start Sync from Revit process? Please confirm.", "Message: Successful Sync",
+                                  "Warning: Start Sync from Revit process? Please confirm.", "Message: Successful Sync"}, texts)
+                    Dim board = Assert.Single(project.MultiThreadDbs.ToList())
+                    Assert.Contains("LED 40W", board.Nodes.Cast(Of element)().Single(Function(n) n.Rvt_Key = "1021").Description)
+                Finally
+                    GlobalData.RevitEnabled = False
+                End Try
+            End Sub)
+    End Sub
+
     ''' <summary>A board with a circuit and a sub-board with its circuit, as the Revit browser's export writes them.</summary>
     Private Shared Function RevitBoard() As XElement
         Return <elementOM id="1015" isSpare="False" isSpace="False" startSlot="" txt="DB1" isPanel="True" FamilyInstanceId="1015" MaxWays="0" level="" poles="3" ph_label="L1L2L3" rvt_id="1020" length="9.144" volts="230" true_load="3600" true_load_a="1200" true_load_b="1200" true_load_c="1200" apparent_load="4000" apparent_load_a="1333.3333333333333" apparent_load_b="1333.3333333333333" apparent_load_c="1333.3333333333333" apparent_current="10.0408742467761" apparent_current_a="10.0408742467761" apparent_current_b="10.0408742467761" apparent_current_c="10.0408742467761" pf="0.9" rating="20" num="1" system_type="PowerCircuit" load_class="" load_name="DB1" EOM_ATS="" EOM_Kind="0:0" EOM_Kind_Source="" EOM_supplied_by_source="False" txt_sys="DB1">

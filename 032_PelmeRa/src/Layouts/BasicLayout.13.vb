@@ -130,7 +130,7 @@ Namespace Layouts
 
         Protected _no_handler As Boolean
         Protected _lock_no_handler As Object
-        Protected _disable_circuit_add_remove_handler As Boolean
+        Public _disable_circuit_add_remove_handler As Boolean
         Protected _disable_add_remove_lock As Object
 
         Protected _no_layout As Boolean
