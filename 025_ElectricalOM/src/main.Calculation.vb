@@ -317,6 +317,8 @@ Partial Public Class main
         If board IsNot Nothing Then
             board.LimitedFaults_IscMax1ph = _limited_fault(board, board.MaxIsc1Ph, limiting, board.Has_LimitedFaults_IscMax1ph)
             board.LimitedFaults_IscMaxPhPh = _limited_fault(board, board.MaxIscPhPh, limiting, board.Has_LimitedFaults_IscMaxPhPh)
+            board.LimitedFaults_IscMaxWithUPSContr = _limited_fault(board, board.maxIscWithUPSContribution, limiting, False)
+            board.LimitedFaults_IscMax1phWithUPSContr = _limited_fault(board, board.maxIscWithUPSContribution1Ph, limiting, False)
         End If
 
         If Not element.ExcludeFromChecks AndAlso element.IsActive Then
@@ -424,6 +426,13 @@ Partial Public Class main
         board.maxIscNonLimitedPhPh = board.MaxIscPhPh
         board.minIscNonLimited1Ph = board.MinIsc1Ph
         board.minIscNonLimitedPhPh = board.MinIscPhPh
+        ' A UPS with an internal resistance (projects of version 18 and before) feeds its ways with
+        ' that resistance in parallel with the maximum loop, as Part1 hands it to them.
+        If board.IsUPS AndAlso board.UPS_R > 0 Then
+            Dim rUps As Double = board.UPS_R / board.ParallelSwitchesCount
+            board.maxIscWithUPSContribution = _fault(element.Cmax * u0, 1 / (1 / (element.Re_circuit_max + n * r1 / toCold) + 1 / rUps), element.Xe_circuit_max + n * x1, f)
+            board.maxIscWithUPSContribution1Ph = _fault(board.Cmax * board.VoltsPhase, 1 / (1 / (board.Re_circuit_1ph_max + 2 * r1ph / toCold) + 1 / rUps), board.Xe_circuit_1ph_max + 2 * x1ph, f)
+        End If
     End Sub
 
     ''' <summary>
