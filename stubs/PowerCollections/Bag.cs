@@ -85,7 +85,10 @@ namespace Wintellect.PowerCollections
 
         public T[] ToArray() => new List<T>(this).ToArray();
 
-        public void CopyTo(T[] array, int arrayIndex) => new List<T>(this).CopyTo(array, arrayIndex);
+        public void CopyTo(T[] array, int arrayIndex)
+        {
+            foreach (var item in this) array[arrayIndex++] = item;
+        }
 
         public IEnumerator<T> GetEnumerator()
         {

@@ -876,7 +876,8 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         Get
             If _treenode IsNot Nothing Then
                 If _
-                _treenode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.switchboard Then
+                _treenode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.switchboard AndAlso
+                DirectCast(_treenode, ElectricalOMCommon.db).isSwitchboard Then
                     Return True
                 End If
             End If
