@@ -21,7 +21,7 @@ Public Class PrintPreview
     Protected Overrides Sub OnLoad(e As EventArgs)
         MyBase.OnLoad(e)
         If root Is Nothing Then Return
-        _schematics_control.InitializeSchema(Nothing, Nothing, root.TreeView, Nothing, Nothing, False, _schematics_control.WaterMark)
+        _schematics_control.InitializeSchema(root._schematics_control._main, Nothing, root.TreeView, Nothing, Nothing, False, _schematics_control.WaterMark)
         Dim _supplies As New [Set](Of Primitives.CircuitOM)
         root._prepare_for_presentation()
         root._recreate_circuits_for_presentation(_supplies)

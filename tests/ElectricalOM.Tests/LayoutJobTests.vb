@@ -1,7 +1,7 @@
 Imports ElectricalOMCommon
 Imports Xunit
 
-''' <summary>The project window's schematic layout jobs: a board's auto and manual layout.</summary>
+''' <summary>The project window's schematic layout jobs: a board's auto and manual layout, the circuit layout preview.</summary>
 Public Class LayoutJobTests
 
     Public Sub New()
@@ -42,6 +42,46 @@ Public Class LayoutJobTests
                 project.TreeView1.SelectedNode = net.Supply
                 project.TreeView1.SelectedNode = board
                 Assert.True(button.Checked)
+            End Sub)
+    End Sub
+
+    ''' <summary>The circuit layout button previews the active supply's circuits: a window with their figures on a page of its own.</summary>
+    <Fact>
+    Public Sub CircuitLayoutPreviewShowsTheCircuits()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim figures As New List(Of Object)
+                Dim failed As Threading.ThreadExceptionEventHandler = Sub(o, e) texts.Add("EXC " & e.Exception.ToString())
+                AddHandler Application.ThreadException, failed
+                Try
+                    Using t As New Timer With {.Interval = 300}
+                        AddHandler t.Tick,
+                            Sub()
+                                For Each f In Application.OpenForms.OfType(Of PelmeRa.PrintPreview)().ToList()
+                                    Try
+                                        Dim doc = CType(Member(Member(f, "_schematics_control"), "ActiveDoc"), MiviTro.Professional.vdObjects.vdDocument)
+                                        figures.AddRange(doc.Model.Entities.Cast(Of Object)())
+                                    Catch ex As Exception
+                                        texts.Add("EXC " & ex.ToString())
+                                    Finally
+                                        f.Close()
+                                    End Try
+                                Next
+                            End Sub
+                        t.Start()
+                        Click(project, "ToolStripButtonDbLyout_Click", "ToolStripButtonDbLyout", texts)
+                    End Using
+                Finally
+                    RemoveHandler Application.ThreadException, failed
+                End Try
+                NoErrors(texts)
+                ' The board's figure and a figure for each of its two circuits, drawn on the preview's own page.
+                Dim kinds = figures.Select(Function(x) x.GetType().Name).ToList()
+                Assert.Contains("LeveledFeeder", kinds)
+                Assert.Equal(2, kinds.Where(Function(k) k = "FinalCircuit").Count())
             End Sub)
     End Sub
 

@@ -85,6 +85,8 @@ Namespace VDFTypes
 
         Public Sub New(cp As BaseShape)
             MyBase.New()
+            SetUnRegisterDocument(cp.Document)
+            Layer = cp.Layer
             Transformby(cp.ECSMatrix)
             visibility = cp.visibility
             ref = cp.ref
