@@ -45,6 +45,30 @@ Public Class LayoutJobTests
             End Sub)
     End Sub
 
+    ''' <summary>A switchboard is always laid out by hand: it reports manual layout, and the auto layout button leaves it so.</summary>
+    <Fact>
+    Public Sub SwitchboardStaysInManualLayout()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                project.TreeView1.SelectedNode = net.Supply
+                Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
+                Dim sb = Assert.IsType(Of db)(net.Supply.Nodes(1))
+                Assert.True(sb.isSwitchboard)
+                Dim layout = CType(sb.Tag, PelmeRa.Primitives.CircuitOM)
+                Dim button = Ctl(Of ToolStripButton)(project, "ToolStripButtonAutoLayoutMode")
+                project.TreeView1.SelectedNode = sb
+                Assert.True(layout.IsManualMode)
+                Assert.False(button.Checked)
+
+                texts.AddRange(Answering(Of Form)(Sub() button.PerformClick(), Nothing))
+                NoErrors(texts)
+                Assert.True(layout.IsManualMode)
+            End Sub)
+    End Sub
+
     ''' <summary>The circuit layout button previews the active supply's circuits: a window with their figures on a page of its own.</summary>
     <Fact>
     Public Sub CircuitLayoutPreviewShowsTheCircuits()
