@@ -242,3 +242,18 @@ Friend Class Network
     Public ThreePhase As element
     Public SinglePhase As element
 End Class
+
+Partial Friend Module Ui
+
+    ''' <summary>
+    ''' The open projects' options dialogs: only a project's closing disposes its dialog, and the end of a
+    ''' test disposes the windows without closing them. Left to the finalizer, a dialog that owned a message
+    ''' box fails in GDI+ under Mono and ends the test process.
+    ''' </summary>
+    Private Sub DisposingForms()
+        For Each project In Application.OpenForms.OfType(Of Global.ElectricalOM.main)().ToList()
+            project.Options.Dispose()
+        Next
+    End Sub
+
+End Module

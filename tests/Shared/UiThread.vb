@@ -39,6 +39,7 @@ Partial Friend Module Ui
                     Catch ex As Exception
                         err = ex
                     Finally
+                        DisposingForms()
                         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                             f.Dispose()
                         Next
@@ -48,6 +49,10 @@ Partial Friend Module Ui
             done.Wait()
         End Using
         If err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(err).Throw()
+    End Sub
+
+    ''' <summary>What a test project disposes at the end of each test, before the open forms (optional).</summary>
+    Partial Private Sub DisposingForms()
     End Sub
 
 End Module
