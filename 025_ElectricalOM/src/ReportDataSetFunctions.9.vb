@@ -515,9 +515,10 @@ Partial Module ReportDataSetFunctions
                         newrowE.Description &= vbNewLine & "(Parallel)"
                     End If
                     ' Switchboard rows are left out of energy-loss and scenario reports. All other
-                    ' rows are still added.
-                    If Not energyLoss OrElse Not el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.switchboard Then
-                        If Not iscsenarions OrElse Not el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.switchboard Then
+                    ' rows are still added (the node kind name switchboard is the board kind's).
+                    Dim is_switchboard As Boolean = el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.switchboard AndAlso CType(el, db).isSwitchboard
+                    If Not energyLoss OrElse Not is_switchboard Then
+                        If Not iscsenarions OrElse Not is_switchboard Then
                             ChartsDataSet.ELEMENT.Rows.Add(newrowE)
                         End If
                     End If

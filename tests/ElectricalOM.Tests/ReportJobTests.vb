@@ -158,4 +158,23 @@ Public Class ReportJobTests
         End Using
     End Function
 
+    ''' <summary>The energy-loss schedule of a board leaves out switchboard rows only: a sub-board has its row.</summary>
+    <Fact>
+    Public Sub EnergyLossScheduleKeepsTheSubBoardsRow()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim board = CType(net.SinglePhase.Parent, db)
+                net.Project.TreeView1.SelectedNode = board
+                Click(net.Project, "TPNToolStripMenuItem_Click", "TPNToolStripMenuItem", texts)
+                Dim subBoard = board.Nodes.Cast(Of Object)().OfType(Of db)().Single()
+                net.Project.TreeView1.SelectedNode = subBoard
+                Click(net.Project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
+                texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                Dim data = CType(Invoke(ProgramType("ReportDataSetFunctions"), "GetBoardCircuitsScheduleReportDataSet", net.Project, board, False, False, True, False, False), DataSet)
+                Assert.Contains(data.Tables("ELEMENT").Rows.Cast(Of DataRow)(), Function(r) CStr(r("Description")).StartsWith(subBoard.Description))
+            End Sub)
+    End Sub
+
 End Class
