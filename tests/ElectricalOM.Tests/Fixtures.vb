@@ -248,12 +248,14 @@ Partial Friend Module Ui
     ''' <summary>
     ''' The open projects' options dialogs: only a project's closing disposes its dialog, and the end of a
     ''' test disposes the windows without closing them. Left to the finalizer, a dialog that owned a message
-    ''' box fails in GDI+ under Mono and ends the test process.
+    ''' box fails in GDI+ under Mono and ends the test process. The licence method a test set goes back to
+    ''' the one the program holds before any check (Demo), so a later test is refused what demo refuses.
     ''' </summary>
     Private Sub DisposingForms()
         For Each project In Application.OpenForms.OfType(Of Global.ElectricalOM.main)().ToList()
             project.Options.Dispose()
         Next
+        SetLicence("Demo")
     End Sub
 
 End Module
