@@ -12,8 +12,7 @@ Public Class CircuitOperationTests
         ProgramData.PrepareFrames()
         PublishDeviceLibrary()
         WriteCircuitTypes()
-        _fixtureTypes = IO.File.ReadAllText(GlobalData.FileFinalCircuitTypes)
-        WriteKindZeroTypes()
+        _fixtureTypes = WriteKindZeroTypes()
     End Sub
 
     ''' <summary>The fixture's circuit types back for the other classes' tests.</summary>
@@ -25,9 +24,13 @@ Public Class CircuitOperationTests
     ''' <summary>
     ''' The installer's circuit types hold kind "0" for both phase counts: the three-phase motor a
     ''' motor starter's circuit takes, and the single-phase lighting kind a circuit changed to one
-    ''' phase falls back to. Each test adds the two beside the fixture's types. Values made up.
+    ''' phase falls back to. Each test adds the two beside the fixture's types, which it returns. Values
+    ''' made up. Apart from the constructor: Mono may load the program's data when it compiles a method
+    ''' that names it, before the test data is in place (see ProgramData).
     ''' </summary>
-    Private Shared Sub WriteKindZeroTypes()
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Shared Function WriteKindZeroTypes() As String
+        Dim fixture = IO.File.ReadAllText(GlobalData.FileFinalCircuitTypes)
         Dim file = XElement.Load(GlobalData.FileFinalCircuitTypes)
         Dim motor As New Data.FinalCircuits.FinalCircuitType(3) With {.ID = "0", .DescriptionEn = "Motor 3Ph", .Watt = 3000, .PF = 0.85,
             .DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Motors}
@@ -36,7 +39,8 @@ Public Class CircuitOperationTests
         file.Add(motor.XElement, lighting.XElement)
         file.Save(GlobalData.FileFinalCircuitTypes)
         GlobalData.ReloadFinalCircuitTypes()
-    End Sub
+        Return fixture
+    End Function
 
     ''' <summary>
     ''' A network whose recalculation has run, registered again as a licensed program stays (see
