@@ -30,9 +30,9 @@ Partial Public Class SourceToSupply(Of SourceType As {New, Class, FeederOM}, _
 #Region "Size"
     Protected Sub _initialize_supplies_indices_array()
         _check_undo()
-        If Not Me._single_ph Then
-            ' Three-phase boards keep one index slot per phase, so 3 slots, and single-phase
-            ' boards keep 1. Any existing indices are discarded.
+        If TypeOf _supplies Is WaysContainer(Of CircuitOM) Then
+            ' Three-phase boards (ways containers) keep one index slot per phase, so 3 slots, and
+            ' single-phase boards keep 1. Any existing indices are discarded.
             _supplies_indices = CType(Array.CreateInstance(GetType(Object), 3), Object())
         Else
             _supplies_indices = CType(Array.CreateInstance(GetType(Object), 1), Object())
