@@ -411,12 +411,16 @@ Partial Public Class main
         Dim u0 As Double = If(element.type = 3, element.VoltsThreePhase / Math.Sqrt(3), element.VoltsPhase)
         Dim n As Integer = If(element.type = 3, 1, 2)
         element.maxIsc = _fault(element.Cmax * u0, element.Re_circuit_max + n * r1 / toCold, element.Xe_circuit_max + n * x1, f)
+        ' A board fed by sources in parallel: the admittance of them all at its busbar (Part1's, its
+        ' cable included), which its ways start from too.
+        If board IsNot Nothing AndAlso Not board.Y_parallel.IsZero Then element.maxIsc = element.Cmax * u0 * board.Y_parallel.Magnitude
         element.maxIscNonLimited = element.maxIsc
         element.minIsc = _fault(cmin * u0, element.Re_circuit_min + (r1 + rn) * lf, element.Xe_circuit_min + (x1 + xn) * lf, f)
         ' The earth fault current at the end of the cable, through the loop impedance Zs found above.
         element.Ief = If(element.ZsOnEarthFault > 0, cmin * element.VoltsEarth / element.ZsOnEarthFault, 0)
         If board Is Nothing Then Exit Sub
         board.MaxIsc1Ph = _fault(board.Cmax * board.VoltsPhase, board.Re_circuit_1ph_max + 2 * r1ph / toCold, board.Xe_circuit_1ph_max + 2 * x1ph, f)
+        If Not board.Y_parallel_1PH.IsZero Then board.MaxIsc1Ph = board.Cmax * board.VoltsPhase * board.Y_parallel_1PH.Magnitude
         board.MaxIscPhPh = _fault(board.Cmax * board.VoltsThreePhase, board.Re_circuit_phph_max + 2 * r1ph / toCold, board.Xe_circuit_phph_max + 2 * x1ph, f)
         board.MinIsc1Ph = _fault(cmin * board.VoltsPhase, board.Re_circuit_1ph_min + 2 * r1ph * lf, board.Xe_circuit_1ph_min + 2 * x1ph * lf, f)
         board.MinIscPhPh = _fault(cmin * board.VoltsThreePhase, board.Re_circuit_phph_min + 2 * r1ph * lf, board.Xe_circuit_phph_min + 2 * x1ph * lf, f)

@@ -15,6 +15,56 @@ Public Class ParallelSupplyTests
         Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
     End Sub
 
+    ''' <summary>
+    ''' Parallel operation of a switchboard's two supplies: the supply's dialog lists the generator;
+    ''' ticked and OK, the two run in parallel (the board's switches to both closed) and the fault
+    ''' level at the board, which its circuits start from, rises.
+    ''' </summary>
+    <Fact>
+    Public Sub ParallelSuppliesRaiseTheFaultLevelAtTheBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                Dim supply As supply = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = OpenProject(), Nothing))
+                texts.AddRange(Answering(Of Form)(Sub() supply = InsertSupply(project), Nothing))
+                AddSwitchSymbols(project._schematics_control.ActiveDoc)
+                project.TreeView1.SelectedNode = supply
+                Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
+                Dim board = CType(supply.Nodes(0), db)
+                project.TreeView1.SelectedNode = board
+                Click(project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
+                Dim circuit = CType(board.Nodes(0), element)
+                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripMenuItem)(project, "AllowMultisourcesToolStripMenuItem").PerformClick(), Nothing))
+                texts.AddRange(InstallImmediateSupply(project, board))
+                Dim generator = CType(project.TreeView1.Nodes(1), supply)
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                NoErrors(texts)
+                Dim alone = board.maxIsc
+                Assert.True(alone > 0)
+
+                project.TreeView1.SelectedNode = supply
+                Dim listed As New List(Of String)
+                texts.AddRange(Answering(Of Global.ElectricalOM.SelectParallelSources)(
+                    Sub() Invoke(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem_Click", Member(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem"), EventArgs.Empty),
+                    Sub(f)
+                        Dim list = f.Controls.OfType(Of CheckedListBox)().Single()
+                        listed.AddRange(list.Items.Cast(Of Object)().Select(Function(x) x.ToString()))
+                        list.SetItemChecked(0, True)
+                        f.BeginInvoke(New Action(Sub() f.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()))
+                    End Sub))
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                NoErrors(texts)
+                Assert.Equal({"Generator"}, listed)
+                Assert.Equal({supply, generator}, supply.ParallelNonIndenticalSources)
+                Dim switches = CType(CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM).Internal, PelmeRa.VDFTypes.MultiPowerSource)
+                Assert.True(switches._find_switch_closed(0) AndAlso switches._find_switch_closed(1))
+                Assert.True(board.maxIsc > alone, board.maxIsc & " " & alone)
+                Assert.Equal(board.maxIsc, circuit.NonLimitedIscMaxStartingPoint)
+            End Sub)
+    End Sub
+
     ''' <summary>Plain blocks for the switch symbols a board's supply switches insert (the program's symbol file, which the installer ships, has them).</summary>
     Private Shared Sub AddSwitchSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
         For Each n In {"switch_open_", "switch_close_"}
