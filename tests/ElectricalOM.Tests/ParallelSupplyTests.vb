@@ -12,57 +12,7 @@ Public Class ParallelSupplyTests
     End Sub
 
     Private Shared Sub NoErrors(texts As List(Of String))
-        Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
-    End Sub
-
-    ''' <summary>
-    ''' Parallel operation of a switchboard's two supplies: the supply's dialog lists the generator;
-    ''' ticked and OK, the two run in parallel (the board's switches to both closed) and the fault
-    ''' level at the board, which its circuits start from, rises.
-    ''' </summary>
-    <Fact>
-    Public Sub ParallelSuppliesRaiseTheFaultLevelAtTheBoard()
-        Ui.Run(
-            Sub()
-                Dim texts As New List(Of String)
-                Dim project As Global.ElectricalOM.main = Nothing
-                Dim supply As supply = Nothing
-                texts.AddRange(Answering(Of Form)(Sub() project = OpenProject(), Nothing))
-                texts.AddRange(Answering(Of Form)(Sub() supply = InsertSupply(project), Nothing))
-                AddSwitchSymbols(project._schematics_control.ActiveDoc)
-                project.TreeView1.SelectedNode = supply
-                Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
-                Dim board = CType(supply.Nodes(0), db)
-                project.TreeView1.SelectedNode = board
-                Click(project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
-                Dim circuit = CType(board.Nodes(0), element)
-                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripMenuItem)(project, "AllowMultisourcesToolStripMenuItem").PerformClick(), Nothing))
-                texts.AddRange(InstallImmediateSupply(project, board))
-                Dim generator = CType(project.TreeView1.Nodes(1), supply)
-                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
-                NoErrors(texts)
-                Dim alone = board.maxIsc
-                Assert.True(alone > 0)
-
-                project.TreeView1.SelectedNode = supply
-                Dim listed As New List(Of String)
-                texts.AddRange(Answering(Of Global.ElectricalOM.SelectParallelSources)(
-                    Sub() Invoke(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem_Click", Member(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem"), EventArgs.Empty),
-                    Sub(f)
-                        Dim list = f.Controls.OfType(Of CheckedListBox)().Single()
-                        listed.AddRange(list.Items.Cast(Of Object)().Select(Function(x) x.ToString()))
-                        list.SetItemChecked(0, True)
-                        f.BeginInvoke(New Action(Sub() f.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()))
-                    End Sub))
-                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
-                NoErrors(texts)
-                Assert.Equal({"Generator"}, listed)
-                Assert.Equal({supply, generator}, supply.ParallelNonIndenticalSources)
-                Dim switches = CType(CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM).Internal, PelmeRa.VDFTypes.MultiPowerSource)
-                Assert.True(switches._find_switch_closed(0) AndAlso switches._find_switch_closed(1))
-                Assert.True(board.maxIsc > alone, board.maxIsc & " " & alone)
-                Assert.Equal(board.maxIsc, circuit.NonLimitedIscMaxStartingPoint)
-            End Sub)
+        Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC") OrElse t.StartsWith("Error")), String.Join(vbLf, texts))
     End Sub
 
     ''' <summary>Plain blocks for the switch symbols a board's supply switches insert (the program's symbol file, which the installer ships, has them).</summary>
@@ -76,51 +26,55 @@ Public Class ParallelSupplyTests
         Next
     End Sub
 
-    ''' <summary>A network with a switchboard under its supply (from the supply's menu item).</summary>
-    Private Shared Function Switchboard(texts As List(Of String)) As Network
-        Dim net = BuildNetwork(texts)
-        AddSwitchSymbols(net.Project._schematics_control.ActiveDoc)
-        net.Project.TreeView1.SelectedNode = net.Supply
-        Click(net.Project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
-        Return net
-    End Function
-
     ''' <summary>
-    ''' The board's tree menu, as a right click on the board prepares it: "Switchboard functions",
-    ''' "Install power supply", then "Install immediate power supply".
+    ''' A supply with a main switchboard (from the supply's menu item) and a three-phase circuit on
+    ''' it; multi sources ticked in the Operations menu, so each supply stands in the tree; then the
+    ''' switchboard given a second supply from its tree menu, as a right click on it prepares the
+    ''' menu: "Switchboard functions", "Install power supply", "Install immediate power supply".
     ''' </summary>
-    Private Shared Function InstallImmediateSupply(project As Global.ElectricalOM.main, board As db) As List(Of String)
+    Private Shared Function TwoSupplies(texts As List(Of String)) As Network
+        Dim net As New Network
+        texts.AddRange(Answering(Of Form)(Sub() net.Project = OpenProject(), Nothing))
+        texts.AddRange(Answering(Of Form)(Sub() net.Supply = InsertSupply(net.Project), Nothing))
+        Dim project = net.Project
+        AddSwitchSymbols(project._schematics_control.ActiveDoc)
+        project.TreeView1.SelectedNode = net.Supply
+        Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
+        Dim board = CType(net.Supply.Nodes(0), db)
+        project.TreeView1.SelectedNode = board
+        Click(project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
+        net.ThreePhase = CType(board.Nodes(0), element)
+        texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripMenuItem)(project, "AllowMultisourcesToolStripMenuItem").PerformClick(), Nothing))
+
         project.TreeView1.SelectedNode = board
         Invoke(project, "prepare_menu", board, True, True)
         Dim functions = project.TreeView1.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Switchboard functions")
         Dim install = functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install power supply")
         Dim immediate = install.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install immediate power supply")
-        Return Answering(Of Form)(Sub() immediate.PerformClick(), Nothing)
+        texts.AddRange(Answering(Of Form)(Sub() immediate.PerformClick(), Nothing))
+        Return net
     End Function
 
     ''' <summary>
     ''' A switchboard given an immediate second supply from its menu: the tree holds both supplies,
-    ''' each with the board under it, and the board's schematic shows both sources.
+    ''' the generator with the board under it, and on the schematic the board is fed from both,
+    ''' closed to its supply and open to the generator.
     ''' </summary>
     <Fact>
     Public Sub BoardWithASecondSupplyShowsBothSources()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
-                Dim net = Switchboard(texts)
+                Dim net = TwoSupplies(texts)
                 Dim project = net.Project
-                Dim board = CType(net.Supply.Nodes(1), db)
-                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripMenuItem)(project, "AllowMultisourcesToolStripMenuItem").PerformClick(), Nothing))
-                texts.AddRange(InstallImmediateSupply(project, board))
+                Dim board = CType(net.ThreePhase.Parent, db)
                 NoErrors(texts)
 
-                ' The tree: the generator stands beside the supply, with the board's copy under it.
                 Assert.Equal(2, project.TreeView1.Nodes.Count)
                 Dim generator = CType(project.TreeView1.Nodes(1), supply)
                 Assert.Equal("Generator", generator.Text)
                 Assert.Equal({board.Text}, generator.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
 
-                ' The schematic: the board is fed from both, closed to the supply and open to the generator.
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
                 Dim source = CType(generator.ExtendedTag, PelmeRa.Primitives.CircuitOM)
                 Assert.Equal(2, sb.Supplies.Modules.Length)
@@ -130,6 +84,98 @@ Public Class ParallelSupplyTests
                 Dim switches = CType(sb.Internal, PelmeRa.VDFTypes.MultiPowerSource)
                 Assert.True(switches._find_switch_closed(0))
                 Assert.True(switches._find_switch_opened(1))
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Parallel operation of a switchboard's two supplies: the supply's dialog lists the generator;
+    ''' ticked and OK, the two run in parallel (the board's switches to both closed) and the fault
+    ''' level at the board, which its circuits start from, rises.
+    ''' </summary>
+    <Fact>
+    Public Sub ParallelSuppliesRaiseTheFaultLevelAtTheBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = TwoSupplies(texts)
+                Dim project = net.Project
+                Dim board = CType(net.ThreePhase.Parent, db)
+                Dim generator = CType(project.TreeView1.Nodes(1), supply)
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                NoErrors(texts)
+                Dim alone = board.maxIsc
+                Assert.True(alone > 0)
+
+                project.TreeView1.SelectedNode = net.Supply
+                Dim listed As New List(Of String)
+                texts.AddRange(Answering(Of Global.ElectricalOM.SelectParallelSources)(
+                    Sub() Invoke(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem_Click", Member(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem"), EventArgs.Empty),
+                    Sub(f)
+                        Dim list = f.Controls.OfType(Of CheckedListBox)().Single()
+                        listed.AddRange(list.Items.Cast(Of Object)().Select(Function(x) x.ToString()))
+                        list.SetItemChecked(0, True)
+                        f.BeginInvoke(New Action(Sub() f.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()))
+                    End Sub))
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                NoErrors(texts)
+                Assert.Equal({"Generator"}, listed)
+                Assert.Equal({net.Supply, generator}, net.Supply.ParallelNonIndenticalSources)
+                Dim switches = CType(CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM).Internal, PelmeRa.VDFTypes.MultiPowerSource)
+                Assert.True(switches._find_switch_closed(0) AndAlso switches._find_switch_closed(1))
+                Assert.True(board.maxIsc > alone, board.maxIsc & " " & alone)
+                Assert.Equal(board.maxIsc, net.ThreePhase.NonLimitedIscMaxStartingPoint)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Switch arrangements for a board with two sources: the arrangement with the board closed to
+    ''' its supply is saved from the switches configuration window; the generator put into
+    ''' operation from its menu closes the board to it; the saved arrangement applied closes the
+    ''' board back to its supply.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedSwitchArrangementClosesTheBoardBackToItsSupply()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = TwoSupplies(texts)
+                Dim project = net.Project
+                Dim board = CType(net.ThreePhase.Parent, db)
+                Dim generator = CType(project.TreeView1.Nodes(1), supply)
+                Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
+                NoErrors(texts)
+                Assert.Equal(0, sb.ActiveSupplyIndex)
+
+                Click(project, "OnSwitchesConfigurationClicked", "SwitchesConfigurationToolStripMenuItem", texts)
+                Dim window = Application.OpenForms.OfType(Of PelmeRa.SwitchesConfigurationForm)().Single()
+                Try
+                    texts.AddRange(Answering(Of PelmeRa.NewSwitchesConfiguration)(
+                        Sub() Ctl(Of Button)(window, "NewConfigurationButton").PerformClick(),
+                        Sub(f)
+                            Ctl(Of TextBox)(f, "DescriptionTextBox").Text = "Normal"
+                            f.BeginInvoke(New Action(Sub() Ctl(Of Button)(f, "OkButton").PerformClick()))
+                        End Sub))
+                    NoErrors(texts)
+                    Assert.Equal({"Normal"}, window.ConfigurationsComboBox.Items.Cast(Of Object)().Select(Function(x) x.ToString()).ToArray())
+                    Assert.Equal({board.Description & ", Supply 1"}, window.ConfigurationDataGridView.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+
+                    ' The generator's tree menu, as a right click on it prepares it: "Put into operation".
+                    project.TreeView1.SelectedNode = generator
+                    Invoke(project, "prepare_menu", generator, True, True)
+                    texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripMenuItem)(project, "ActivateSupplyToolStripMenuItem").PerformClick(), Nothing))
+                    NoErrors(texts)
+                    ' The board's figure, with its switches, stands with the board's section that is fed.
+                    Dim switches = Function() CType(sb.ActiveSwitchboard.Internal, PelmeRa.VDFTypes.MultiPowerSource)
+                    Assert.Equal(1, sb.ActiveSupplyIndex)
+                    Assert.True(switches()._find_switch_opened(0) AndAlso switches()._find_switch_closed(1))
+
+                    texts.AddRange(Answering(Of Form)(Sub() Ctl(Of Button)(window, "ApplyConfigurationButton").PerformClick(), Nothing))
+                    NoErrors(texts)
+                    Assert.Equal(0, sb.ActiveSupplyIndex)
+                    Assert.True(switches()._find_switch_closed(0) AndAlso switches()._find_switch_opened(1))
+                Finally
+                    window.Close()
+                End Try
             End Sub)
     End Sub
 

@@ -194,7 +194,8 @@ Namespace Layouts
         Public Sub _MakeCloseOpenSwitchForParallelSupplies(Optional forceOpen As Boolean = False)
             For Each c As supply In CType(Me.TreeNode.Parent, supply).getSuppliesForParallel
                 If c IsNot Me.TreeNode.Parent Then
-                    Dim device As SwitchBoardOM = c.ExtendedTag.ListAllSwitchboards(0)
+                    ' The container's default member is Occupied, so its first board is read through Item.
+                    Dim device As SwitchBoardOM = c.ExtendedTag.ListAllSwitchboards.Item(0)
                     If device IsNot Nothing Then
                         Dim device_new = device.Supplies.IndexOf(c.ExtendedTag)
                         If CType(Me.TreeNode.Parent, supply).ParallelSources.Contains(c) OrElse CType(Me.TreeNode.Parent, supply).ParallelNonIndenticalSources.Contains(c) Then
