@@ -28,11 +28,9 @@ Public Class ParallelSupplyTests
 
     ''' <summary>
     ''' A supply with a main switchboard (from the supply's menu item) and a three-phase circuit on
-    ''' it; multi sources ticked in the Operations menu, so each supply stands in the tree; then the
-    ''' switchboard given a second supply from its tree menu, as a right click on it prepares the
-    ''' menu: "Switchboard functions", "Install power supply", "Install immediate power supply".
+    ''' it; multi sources ticked in the Operations menu, so each supply stands in the tree.
     ''' </summary>
-    Private Shared Function TwoSupplies(texts As List(Of String)) As Network
+    Private Shared Function Switchboard(texts As List(Of String)) As Network
         Dim net As New Network
         texts.AddRange(Answering(Of Form)(Sub() net.Project = OpenProject(), Nothing))
         texts.AddRange(Answering(Of Form)(Sub() net.Supply = InsertSupply(net.Project), Nothing))
@@ -45,13 +43,27 @@ Public Class ParallelSupplyTests
         Click(project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
         net.ThreePhase = CType(board.Nodes(0), element)
         texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripMenuItem)(project, "AllowMultisourcesToolStripMenuItem").PerformClick(), Nothing))
+        Return net
+    End Function
 
+    ''' <summary>
+    ''' The board's tree menu, as a right click on it prepares the menu: "Switchboard functions",
+    ''' "Install power supply", then the item named.
+    ''' </summary>
+    Private Shared Function InstallSupply(project As Global.ElectricalOM.main, board As db, item As String) As List(Of String)
         project.TreeView1.SelectedNode = board
         Invoke(project, "prepare_menu", board, True, True)
         Dim functions = project.TreeView1.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Switchboard functions")
         Dim install = functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install power supply")
-        Dim immediate = install.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install immediate power supply")
-        texts.AddRange(Answering(Of Form)(Sub() immediate.PerformClick(), Nothing))
+        Dim chosen = install.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = item)
+        Assert.True(chosen.Enabled, item)
+        Return Answering(Of Form)(Sub() chosen.PerformClick(), Nothing)
+    End Function
+
+    ''' <summary>The switchboard given an immediate second supply, a generator.</summary>
+    Private Shared Function TwoSupplies(texts As List(Of String)) As Network
+        Dim net = Switchboard(texts)
+        texts.AddRange(InstallSupply(net.Project, CType(net.ThreePhase.Parent, db), "Install immediate power supply"))
         Return net
     End Function
 
@@ -176,6 +188,36 @@ Public Class ParallelSupplyTests
                 Finally
                     window.Close()
                 End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A switchboard given a second feed picked in the supply selection window ("Install supply
+    ''' from ..."): a way of the distribution board beside it; the board is then fed from both.
+    ''' </summary>
+    <Fact>
+    Public Sub BoardFedFromAPickedSecondSupply()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                AddSwitchSymbols(project._schematics_control.ActiveDoc)
+                project.TreeView1.SelectedNode = net.Supply
+                Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
+                Dim board = CType(net.Supply.Nodes(1), db)
+                texts.AddRange(InstallSupply(project, board, "Install supply from ..."))
+                Dim pick = Application.OpenForms.OfType(Of PelmeRa.SupplySelectionX)().Single()
+                Dim source = CType(net.ThreePhase.Parent, db)
+                Assert.Equal({"Supply -> " & source.Description}, pick.DistributionBoards.Items.Cast(Of Object)().Select(Function(x) x.ToString()).ToArray())
+                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of Button)(pick, "SelectButton").PerformClick(), Nothing))
+                NoErrors(texts)
+
+                Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
+                Assert.Equal(2, sb.Supplies.Modules.Length)
+                Assert.Same(source.ExtendedTag, sb.Supplies.Modules(1))
+                ' The board's way: three spare ways of the distribution board, one a line, now feed it.
+                Assert.Equal(3, source.Nodes.Cast(Of TreeNode)().Count(Function(n) n.Text.EndsWith("==> " & board.Text)))
             End Sub)
     End Sub
 
