@@ -8,7 +8,8 @@ Imports ElectricalOMCommon.Tree
 Partial Public Module Electrical2OMeditionFunctions
 
     Public elementsData As Hashtable
-    Public WORKING_PATH As String
+    ' The program's folder, where the installer puts its data files (Excel report templates and others).
+    Public WORKING_PATH As String = Path.GetDirectoryName(GetType(Electrical2OMeditionFunctions).Assembly.Location) & Path.DirectorySeparatorChar
 
 
     Public EEO_Runing As Boolean = False 'Stores if calculation is physically running

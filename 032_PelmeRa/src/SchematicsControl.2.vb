@@ -87,6 +87,8 @@ Partial Public Class SchematicsControl
         ActiveDoc.EnableActiveLayerFrozen = True
         ' The document starts with figure draw events frozen; the colouring (ActiveDoc_OnDrawFigure) needs them.
         ActiveDoc.FreezeEntityDrawEvents.Push(False)
+        ' The drawing commands take the document and the command line the page toolbar's print sends to.
+        _DrawingCommands.init(ElectricalOMCommon.DrawingCommands.ModuleParentEnum.Schematics, ActiveDoc, VdFramedControl1.CommandLine, PropertyGridView, BaseControl, TryCast(_main, Form))
     End Sub
 
     ''' <summary>The host's property grid (the host names it pg).</summary>

@@ -135,6 +135,12 @@ namespace MiviTro.Professional.ActionUtilities
             return ret == StatusCode.Success ? pt : null;
         }
 
+        /// <summary>The "move" command of the command line: selection and both points from the user.</summary>
+        public static void MoveEx(vdDocument doc)
+        {
+            new vdCommandAction(doc).CmdMove(null, null, null);
+        }
+
         /// <summary>Moves the selection by the vector from FromPoint to ToPoint (user coordinates).</summary>
         public bool CmdMove(object SelSet, object FromPoint, object ToPoint)
         {
