@@ -121,14 +121,27 @@ Partial Public Class db
         End Set
     End Property
 
-    ''' <summary>A split board: its sections are listed on one split-board schedule.</summary>
+    ''' <summary>
+    ''' A split board: its ways hold its sections (boards marked isSplitDB, as an extension board
+    ''' is) and spare ways only; its sections are listed on one split-board schedule. A board with
+    ''' circuits of its own beside a section stays on the board schedule.
+    ''' </summary>
     Public Function IsSplitBoardForEXCEL_Reports() As Boolean
-        Return isSplitDB
+        If isSplitDB Then Return False
+        Dim sections As Integer = 0
+        For Each n As Object In Nodes
+            If TypeOf n Is db AndAlso CType(n, db).isSplitDB Then
+                sections += 1
+            ElseIf Not TypeOf n Is spare Then
+                Return False
+            End If
+        Next
+        Return sections > 0
     End Function
 
     ''' <summary>A section of a split board: a board scheduled directly under a split board.</summary>
     Public Function IsSplitBoardBoardSectionForEXCEL_Reports() As Boolean
         Dim p As db = TryCast(ParentForSchedules(), db)
-        Return p IsNot Nothing AndAlso p.isSplitDB
+        Return p IsNot Nothing AndAlso p.IsSplitBoardForEXCEL_Reports
     End Function
 End Class
