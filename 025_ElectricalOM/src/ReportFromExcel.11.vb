@@ -151,6 +151,8 @@ Partial Public Class ReportFromExcel
                 rowOffset += 1
             Next
         Next
+        ' The copy made after the last floor is no floor's row.
+        If rowOffset > 0 Then rowsToRemove.Add(lastRowIndex + 1)
 
         Dim removedCount As Integer = 0
         ' Each removal shifts later rows up by one, so the index is reduced by the number already

@@ -101,10 +101,9 @@ Partial Public Class reportview
 
         If enumExcelTemplateType = ReportFromExcel.EnumExcelTemplateType.HL_LOADDENSITY_FLD Then
 
-            ' Showing the form raises its Load event. It is placed at the corner at 1x1 and closed
-            ' at once, so its grid is filled without the user seeing it. The reference to
-            ' DataGridView1 is taken before Show and is still read after Close, so the rows must
-            ' be filled during Show.
+            ' Showing the form raises its Load event. It is placed at the corner at 1x1, so its
+            ' grid is filled without the user seeing it, and closed once the report has read the
+            ' grid (Mono empties a grid's rows when its closed form is disposed).
             Dim frm As New LoadDensitySummaryPerFloorLevel With {
                 .DataGridView = FDL_DataGrid,
             .Location = New Point(0, 0),
@@ -113,9 +112,9 @@ Partial Public Class reportview
             }
             FDL_DataGrid = frm.DataGridView1
             frm.Show(Me)
-            frm.Close()
 
             If FDL_DataGrid.RowCount = 0 Then
+                frm.Close()
                 MessageBox.Show("No relevant elements found in the active model!", "Message",
                                 Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Exit Sub
@@ -131,6 +130,7 @@ Partial Public Class reportview
             ReportFromExcel.KeepSheets = keep_sheets
             frm1.FLD_DataGrid = FDL_DataGrid
             frm1.ShowDialog(Me)
+            frm.Close()
             ' These references are cleared before Dispose so the disposed form no longer holds
             ' main or the grid.
             frm1.ForceFile = Nothing

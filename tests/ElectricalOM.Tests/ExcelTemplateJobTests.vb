@@ -42,7 +42,7 @@ Public Class ExcelTemplateJobTests
             texts.AddRange(Answering(Of Form)(Sub() Invoke(rv, "SwitchboardsToolStripMenuItem_Click", Member(rv, item), EventArgs.Empty), Nothing))
         End Using
         Assert.False(texts.Any(Function(x) x.StartsWith("Unhandled") OrElse x.StartsWith("EXC")), String.Join(vbLf, texts))
-        Assert.NotNull(sheets)
+        Assert.True(sheets IsNot Nothing, String.Join(vbLf, texts))
         Assert.DoesNotContain(sheets.Values.SelectMany(Function(v) v), Function(r) r.Contains("&c") OrElse r.Contains("&f_") OrElse r.Contains("&s_") OrElse r.Contains("&new_"))
         Return sheets
     End Function
@@ -90,6 +90,62 @@ Public Class ExcelTemplateJobTests
                 Assert.Equal(second + 14, rows.Count)
                 texts.AddRange(Answering(Of Form)(Sub() Invoke(project.Reportview1, "SwitchboardsToolStripMenuItem_Click", Member(project.Reportview1, "DistributionBoardsToolStripMenuItem"), EventArgs.Empty), Nothing))
                 Assert.Contains(texts, Function(x) x.Contains("No relevant elements found"))
+            End Sub)
+    End Sub
+
+    ''' <summary>Excel reports, After diversity maximum demand: a sheet per supply with a row for its board.</summary>
+    <Fact>
+    Public Sub AdmdReportGivesTheSupplysBoards()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim board = CType(net.Supply.Nodes(0), db)
+                Dim sheets = Report(net.Project, "AfterDiversityMaximumDemandToolStripMenuItem", texts)
+                Dim rows = sheets(sheets.Keys.Single(Function(k) k.StartsWith("ADMD ")))
+                Assert.Contains(rows, Function(r) r.StartsWith(board.Description & "|"))
+            End Sub)
+    End Sub
+
+    ''' <summary>Two spaces on the board, on two floors (as the board's spaces grid leaves them).</summary>
+    Private Shared Function WithSpaces(texts As List(Of String)) As Network
+        Dim net = BuildNetwork(texts)
+        Dim board = CType(net.Supply.Nodes(0), db)
+        Dim office As New SpaceRow.SpaceType With {.Name = "Office", .Density = 25, .DensityMethod = SpaceRow.EnumDensityMethod.WattPerM2}
+        board.SpaceRows = New List(Of SpaceRow) From {
+            New SpaceRow(board, office) With {.Name = "Room 1", .Level = "Ground", .AreaOrUnits = 100, .Diversity = 1, .pf = 0.9},
+            New SpaceRow(board, office) With {.Name = "Room 2", .Level = "First", .AreaOrUnits = 40, .Diversity = 1, .pf = 0.9}}
+        Return net
+    End Function
+
+    ''' <summary>Excel reports, Load densities details: the board's sheet lists its spaces, a row each.</summary>
+    <Fact>
+    Public Sub LoadDensityDetailsListTheBoardsSpaces()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = WithSpaces(texts)
+                Dim board = CType(net.Supply.Nodes(0), db)
+                Dim sheets = Report(net.Project, "LoadDensitiesDetailsToolStripMenuItem", texts)
+                Dim rows = sheets("1." & board.PrefixForExcelSpreadSheet)
+                Assert.Contains(rows, Function(r) r.StartsWith("Room 1|Ground|Office|25|W/m²|100|"))
+                Assert.Contains(rows, Function(r) r.StartsWith("Room 2|First|Office|25|W/m²|40|"))
+            End Sub)
+    End Sub
+
+    ''' <summary>Excel reports, Load densities floor summary: a row a floor (once each), the space type's density in a column of its own.</summary>
+    <Fact>
+    Public Sub LoadDensityFloorSummaryGivesARowAFloor()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = WithSpaces(texts)
+                Dim sheets = Report(net.Project, "LoadDensitiesFloorSummaryToolStripMenuItem", texts)
+                Dim rows = sheets(sheets.Keys.Single(Function(k) k <> "Front cover"))
+                ' The density marker's column gives the floors' units, the space type's column follows it.
+                Assert.Contains(rows, Function(r) r.StartsWith("|Floor|Area (m²)|Units|Office (25 W/m²)|Total W/m²|"))
+                Assert.Equal(1, rows.Where(Function(r) r.StartsWith("|Ground|100|0|25|")).Count())
+                Assert.Equal(1, rows.Where(Function(r) r.StartsWith("|First|40|0|25|")).Count())
             End Sub)
     End Sub
 
