@@ -41,7 +41,7 @@ Partial Public Class db
                             ' that follow work from the updated settings.
                             CType(sw.ExtendedTag.Treenode, db).MatchDeviceAndCableProperties(Me)
 
-                            ci.CopySupplySideDevices(ci.Switchboards(index))
+                            ci.CopySupplySideDevices(ci.Switchboards.Item(index))
 
                             Dim sw_in_ci As Object = sw.ExtendedTag.Switchboards.IndexOf(sw.ExtendedTag)
 
@@ -67,7 +67,7 @@ Partial Public Class db
                                     Dim supply_id As Integer = sw.ExtendedTag.SuppliesIndexes(index_in_ci)
                                     sw.ExtendedTag.Internal._conductor_label_q(supply_id, sw.CableLabelForSchematic, sw.get_conductor_Block)
 
-                                    Dim supply As Object = sw.ExtendedTag.Supplies(index_in_ci)
+                                    Dim supply As Object = sw.ExtendedTag.Supplies.Item(index_in_ci)
                                     Dim sp_index As Integer
 
                                     If supply IsNot Nothing Then

@@ -1,0 +1,122 @@
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>A switchboard given a second feed from a way of the distribution board beside it: its switch to that feed closed, and its two switches run in parallel.</summary>
+Public Class HangJobTests
+
+    Public Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        PublishDeviceLibrary()
+        WriteCircuitTypes()
+    End Sub
+
+    Private Shared Sub NoErrors(texts As List(Of String))
+        Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC") OrElse t.StartsWith("Error")), String.Join(vbLf, texts))
+    End Sub
+
+    Private Shared Sub AddSwitchSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
+        For Each n In {"switch_open_", "switch_close_"}
+            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
+            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
+            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
+            doc.Blocks.AddItem(b)
+            b.Update()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The network with a switchboard beside its distribution board, the switchboard given a second
+    ''' feed picked in the supply selection window ("Install supply from ..."): a way of the board.
+    ''' </summary>
+    Private Shared Function FedFromTheBoard(texts As List(Of String), ByRef board As db) As Network
+        Dim net = BuildNetwork(texts)
+        Dim project = net.Project
+        AddSwitchSymbols(project._schematics_control.ActiveDoc)
+        project.TreeView1.SelectedNode = net.Supply
+        Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
+        board = CType(net.Supply.Nodes(1), db)
+        project.TreeView1.SelectedNode = board
+        Invoke(project, "prepare_menu", board, True, True)
+        Dim functions = project.TreeView1.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Switchboard functions")
+        Dim install = functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install power supply")
+        Dim chosen = install.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install supply from ...")
+        texts.AddRange(Answering(Of Form)(Sub() chosen.PerformClick(), Nothing))
+        Dim pick = Application.OpenForms.OfType(Of PelmeRa.SupplySelectionX)().Single()
+        texts.AddRange(Answering(Of Form)(Sub() Ctl(Of Button)(pick, "SelectButton").PerformClick(), Nothing))
+        Return net
+    End Function
+
+    ''' <summary>The switch to the second feed closed, as its right click "Make closed" does (with undo and recalculation).</summary>
+    Private Shared Sub CloseToTheSecondFeed(project As Global.ElectricalOM.main, sb As PelmeRa.Primitives.SwitchBoardOM, texts As List(Of String))
+        Dim port = CInt(CType(sb, Object).Atoms.Length) + 1
+        texts.AddRange(Answering(Of Form)(Sub() project._schematics_control._ptr_root._close_switch_action(sb, port, True), Nothing))
+    End Sub
+
+    ''' <summary>
+    ''' Closing the switchboard's switch to its second feed: the board is fed from the distribution
+    ''' board's way, open to its supply, and stands in the tree under the distribution board.
+    ''' </summary>
+    <Fact>
+    Public Sub ClosingTheSwitchToTheSecondFeedFeedsTheBoardFromTheWay()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim board As db = Nothing
+                Dim net = FedFromTheBoard(texts, board)
+                Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
+                CloseToTheSecondFeed(net.Project, sb, texts)
+                NoErrors(texts)
+                Assert.Equal(1, sb.ActiveSupplyIndex)
+                Dim switches = CType(sb.Internal, PelmeRa.VDFTypes.MultiPowerSource)
+                Assert.True(switches._find_switch_opened(0) AndAlso switches._find_switch_closed(1))
+                Assert.Same(net.ThreePhase.Parent, sb.ActiveSwitchboard.TreeNode.Parent)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Parallel operation of the board fed from the way: the dialog lists the board's section on
+    ''' its supply; ticked and OK, the two run in parallel and the board's switches to both feeds
+    ''' are closed.
+    ''' </summary>
+    <Fact>
+    Public Sub ParallelSwitchesOfABoardFedFromAWayCloseBothFeeds()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim board As db = Nothing
+                Dim net = FedFromTheBoard(texts, board)
+                Dim project = net.Project
+                Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
+                CloseToTheSecondFeed(project, sb, texts)
+                Dim fed = CType(sb.ActiveSwitchboard.TreeNode, db)
+                project.TreeView1.SelectedNode = fed
+                Dim listed As New List(Of String)
+                texts.AddRange(Answering(Of Global.ElectricalOM.SelectParallelSources)(
+                    Sub() Invoke(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem_Click", Member(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem"), EventArgs.Empty),
+                    Sub(f)
+                        Dim list = f.Controls.OfType(Of CheckedListBox)().Single()
+                        listed.AddRange(list.Items.Cast(Of Object)().Select(Function(x) x.ToString()))
+                        list.SetItemChecked(0, True)
+                        f.BeginInvoke(New Action(
+                            Sub()
+                                Try
+                                    f.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
+                                Catch ex As Exception
+                                    ' Left open, the dialog would hold the test.
+                                    texts.Add("EXC OK " & ex.ToString())
+                                    f.Close()
+                                End Try
+                            End Sub))
+                    End Sub))
+                NoErrors(texts)
+                Assert.Equal({board.Text}, listed)
+                Assert.Equal({fed, board}, fed.ParallelSwitches)
+                For Each d In fed.ParallelSwitches
+                    Dim switches = CType(CType(d.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM).Internal, PelmeRa.VDFTypes.MultiPowerSource)
+                    Assert.True(switches._find_switch_closed(0) AndAlso switches._find_switch_closed(1), d.Text)
+                Next
+            End Sub)
+    End Sub
+
+End Class
