@@ -343,7 +343,7 @@ Partial Public Class db
                     index = internal.Switchboards.indexOf(item.ExtendedTag)
                     If index >= 0 Then
                         CType(item.ExtendedTag.Treenode, db).MatchDeviceAndCableProperties(Me)
-                        internal.CopySupplySideDevices(internal.Switchboards(index))
+                        internal.CopySupplySideDevices(internal.Switchboards.Item(index))
                         Dim switchboardIndex = item.ExtendedTag.Switchboards.IndexOf(item.ExtendedTag)
                         item.ExtendedTag.Internal._force_make_closed(switchboardIndex)
                         item.ExtendedTag.Regrow()
@@ -353,7 +353,7 @@ Partial Public Class db
                         Dim sw_index = item.ExtendedTag.Switchboards.IndexOf(item.ExtendedTag)
                         Dim supInd As Integer = item.ExtendedTag.SuppliesIndexes(sw_index)
                         item.ExtendedTag.Internal._conductor_label_q(supInd, item.CableLabelForSchematic, item.get_conductor_Block())
-                        Dim supply = item.ExtendedTag.Supplies(sw_index)
+                        Dim supply = item.ExtendedTag.Supplies.Item(sw_index)
                         ' The supply handlers run only when a supply exists and lists this board.
                         ' The label update and the regrow still run when they do not.
                         If supply IsNot Nothing Then

@@ -53,6 +53,30 @@ Public Class HangJobTests
         texts.AddRange(Answering(Of Form)(Sub() project._schematics_control._ptr_root._close_switch_action(sb, port, True), Nothing))
     End Sub
 
+    ''' <summary>The board's "Parallel operation" from the project's menu, the first switch listed ticked and OK; gives the switches listed.</summary>
+    Private Shared Function RunInParallel(project As Global.ElectricalOM.main, fed As db, texts As List(Of String)) As List(Of String)
+        project.TreeView1.SelectedNode = fed
+        Dim listed As New List(Of String)
+        texts.AddRange(Answering(Of Global.ElectricalOM.SelectParallelSources)(
+            Sub() Invoke(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem_Click", Member(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem"), EventArgs.Empty),
+            Sub(f)
+                Dim list = f.Controls.OfType(Of CheckedListBox)().Single()
+                listed.AddRange(list.Items.Cast(Of Object)().Select(Function(x) x.ToString()))
+                list.SetItemChecked(0, True)
+                f.BeginInvoke(New Action(
+                    Sub()
+                        Try
+                            f.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
+                        Catch ex As Exception
+                            ' Left open, the dialog would hold the test.
+                            texts.Add("EXC OK " & ex.ToString())
+                            f.Close()
+                        End Try
+                    End Sub))
+            End Sub))
+        Return listed
+    End Function
+
     ''' <summary>
     ''' Closing the switchboard's switch to its second feed: the board is fed from the distribution
     ''' board's way, open to its supply, and stands in the tree under the distribution board.
@@ -77,7 +101,8 @@ Public Class HangJobTests
     ''' <summary>
     ''' Parallel operation of the board fed from the way: the dialog lists the board's section on
     ''' its supply; ticked and OK, the two run in parallel and the board's switches to both feeds
-    ''' are closed.
+    ''' are closed. A setting then changed on one switch (its cable length shown, as the details
+    ''' grid sets it) is matched on the other.
     ''' </summary>
     <Fact>
     Public Sub ParallelSwitchesOfABoardFedFromAWayCloseBothFeeds()
@@ -86,29 +111,10 @@ Public Class HangJobTests
                 Dim texts As New List(Of String)
                 Dim board As db = Nothing
                 Dim net = FedFromTheBoard(texts, board)
-                Dim project = net.Project
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
-                CloseToTheSecondFeed(project, sb, texts)
+                CloseToTheSecondFeed(net.Project, sb, texts)
                 Dim fed = CType(sb.ActiveSwitchboard.TreeNode, db)
-                project.TreeView1.SelectedNode = fed
-                Dim listed As New List(Of String)
-                texts.AddRange(Answering(Of Global.ElectricalOM.SelectParallelSources)(
-                    Sub() Invoke(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem_Click", Member(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem"), EventArgs.Empty),
-                    Sub(f)
-                        Dim list = f.Controls.OfType(Of CheckedListBox)().Single()
-                        listed.AddRange(list.Items.Cast(Of Object)().Select(Function(x) x.ToString()))
-                        list.SetItemChecked(0, True)
-                        f.BeginInvoke(New Action(
-                            Sub()
-                                Try
-                                    f.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
-                                Catch ex As Exception
-                                    ' Left open, the dialog would hold the test.
-                                    texts.Add("EXC OK " & ex.ToString())
-                                    f.Close()
-                                End Try
-                            End Sub))
-                    End Sub))
+                Dim listed = RunInParallel(net.Project, fed, texts)
                 NoErrors(texts)
                 Assert.Equal({board.Text}, listed)
                 Assert.Equal({fed, board}, fed.ParallelSwitches)
@@ -116,6 +122,10 @@ Public Class HangJobTests
                     Dim switches = CType(CType(d.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM).Internal, PelmeRa.VDFTypes.MultiPowerSource)
                     Assert.True(switches._find_switch_closed(0) AndAlso switches._find_switch_closed(1), d.Text)
                 Next
+
+                fed.ShowLength = Not board.ShowLength
+                fed.MatchDeviceAndCablePropertiesForParallel()
+                Assert.Equal(fed.ShowLength, board.ShowLength)
             End Sub)
     End Sub
 
