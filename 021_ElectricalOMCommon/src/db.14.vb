@@ -351,7 +351,7 @@ Partial Public Class db
         ''' </summary>
         Public Overrides Function ToString() As String
             Try
-                Dim b = db.Tag.Supplies(db.Tag.ActiveSwitchboard.Switchboards.Indexof(db.Tag))
+                Dim b = db.Tag.Supplies.Item(db.Tag.ActiveSwitchboard.Switchboards.Indexof(db.Tag))
                 Dim t = b.Treenode
                 Dim way As String = db.Tag._way_of_circuit_in_switchboard(db.Tag, t.type, t.SwitchboardDBWayStyle)
                 ' DC boards get ".dc". Type 1 boards take the phase from their colour, and an

@@ -159,11 +159,11 @@ Partial Public Class db
                     If db1.ParallelSwitchesCount > 1 Then
                         For Each item In db1.ParallelSwitches
                             If item IsNot node Then
-                                Dim itemSwitchboard = item.Tag.Switchboards(item.Tag.Switchboards.Indexof(item.Tag))
-                                Dim nodeSwitchboard = node.Tag.Switchboards(node.Tag.Switchboards.Indexof(node.Tag))
+                                Dim itemSwitchboard = item.Tag.Switchboards.Item(item.Tag.Switchboards.Indexof(item.Tag))
+                                Dim nodeSwitchboard = node.Tag.Switchboards.Item(node.Tag.Switchboards.Indexof(node.Tag))
                                 ' Only parallel switches fed from the same supply as this node
                                 ' are listed here.
-                                If itemSwitchboard.supplies(item.Tag.Switchboards.Indexof(item.Tag)) Is nodeSwitchboard.supplies(node.Tag.Switchboards.Indexof(node.Tag)) Then
+                                If itemSwitchboard.supplies.Item(item.Tag.Switchboards.Indexof(item.Tag)) Is nodeSwitchboard.supplies.Item(node.Tag.Switchboards.Indexof(node.Tag)) Then
                                     item._mirror_calcs(CType(node, db))
                                     item.ActiveSupply = db1.ActiveSupply
                                     nodes.Add(item)

@@ -152,9 +152,9 @@ NEXT_ELEMENT:
                     ' Second pass: root DBs whose parallel switches include the active switchboard
                     ' are treated as closed to it as well.
                     If _tnz.ExtendedTag IsNot ActiveSwitchboard AndAlso _tnz.Parent Is Nothing Then
-                        If _tnz.ExtendedTag.Supplies(0) IsNot Nothing AndAlso TypeOf (_tnz.ExtendedTag.Supplies(0).TreeNode) Is ElectricalOMCommon.db AndAlso _tnz.ParallelSwitches IsNot Nothing Then
+                        If _tnz.ExtendedTag.Supplies.Item(0) IsNot Nothing AndAlso TypeOf (_tnz.ExtendedTag.Supplies.Item(0).TreeNode) Is ElectricalOMCommon.db AndAlso _tnz.ParallelSwitches IsNot Nothing Then
                             If _tnz.ParallelSwitches.Contains(ActiveSwitchboard.TreeNode) Then
-                                _l.Add(_tnz.ExtendedTag.Supplies(0).TreeNode)
+                                _l.Add(_tnz.ExtendedTag.Supplies.Item(0).TreeNode)
                             End If
                         End If
                     End If
