@@ -132,7 +132,7 @@ Public Class CableListJobTests
     End Sub
 
     ''' <summary>A board with a circuit and a sub-board with its circuit, as the Revit browser's export writes them.</summary>
-    Private Shared Function RevitBoard() As XElement
+    Friend Shared Function RevitBoard() As XElement
         Return <elementOM id="1015" isSpare="False" isSpace="False" startSlot="" txt="DB1" isPanel="True" FamilyInstanceId="1015" MaxWays="0" level="" poles="3" ph_label="L1L2L3" rvt_id="1020" length="9.144" volts="230" true_load="3600" true_load_a="1200" true_load_b="1200" true_load_c="1200" apparent_load="4000" apparent_load_a="1333.3333333333333" apparent_load_b="1333.3333333333333" apparent_load_c="1333.3333333333333" apparent_current="10.0408742467761" apparent_current_a="10.0408742467761" apparent_current_b="10.0408742467761" apparent_current_c="10.0408742467761" pf="0.9" rating="20" num="1" system_type="PowerCircuit" load_class="" load_name="DB1" EOM_ATS="" EOM_Kind="0:0" EOM_Kind_Source="" EOM_supplied_by_source="False" txt_sys="DB1">
                    <elementOM id="1" isSpare="False" isSpace="False" startSlot="1" poles="1" ph_label="L1" rvt_id="1021" length="6.6333790464204165" volts="230" true_load="45" true_load_a="45" true_load_b="0" true_load_c="0" apparent_load="50" apparent_load_a="50" apparent_load_b="0" apparent_load_c="0" apparent_current="0.21739130434782608" apparent_current_a="0.21739130434782608" apparent_current_b="0" apparent_current_c="0" pf="0.9" rating="20" num="2" system_type="PowerCircuit" load_class="" load_name="LED 20W" EOM_ATS="" level="" EOM_Kind="" EOM_Kind_Source="" EOM_supplied_by_source="False" FamilyInstanceId="1017" txt_sys="LED 20W"/>
                    <elementOM id="2" isSpare="False" isSpace="False" startSlot="2" poles="1" ph_label="L2" rvt_id="1022" length="5.8452858086453858" volts="230" true_load="1800" true_load_a="0" true_load_b="1800" true_load_c="0" apparent_load="2000" apparent_load_a="0" apparent_load_b="2000" apparent_load_c="0" apparent_current="8.695652173913043" apparent_current_a="0" apparent_current_b="8.695652173913043" apparent_current_c="0" pf="0.9" rating="20" num="2" system_type="PowerCircuit" load_class="" load_name="Twin 13A" EOM_ATS="" level="" EOM_Kind="" EOM_Kind_Source="" EOM_supplied_by_source="False" FamilyInstanceId="1019" txt_sys="Twin 13A"/>
@@ -143,7 +143,7 @@ Public Class CableListJobTests
     End Function
 
     ''' <summary>Runs the action pressing OK or Yes in the boxes it shows; gives their texts.</summary>
-    Private Shared Function Confirming(action As Action) As List(Of String)
+    Friend Shared Function Confirming(action As Action) As List(Of String)
         Dim texts As New List(Of String)
         Dim idle As EventHandler =
             Sub(s, e)

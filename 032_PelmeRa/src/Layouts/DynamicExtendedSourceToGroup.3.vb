@@ -90,7 +90,7 @@ Namespace Layouts
                     _add_group_all_below()
                     ' The board shrinks by one circuit width, e.g. 12 ways on a three-phase board
                     ' become 9.
-                    Resize(Atoms.Length - _shift_value_phase)
+                    DirectCast(Me, GroupOM).Resize(Atoms.Length - _shift_value_phase)
                 Else
                     Regrow()
                 End If
