@@ -162,8 +162,6 @@ Partial Public Class main
         DB.Ib = If(DB.DC, DB.IB_L1 + DB.IB_L2 + DB.IB_L3, Math.Max(DB.IB_L1, Math.Max(DB.IB_L2, DB.IB_L3)))
         DB.IbNoHarmonics = DB.Ib
 
-        ' Closed parallel switchboards add their loop admittances to this board once per pass.
-        updateMultiSupplies(DB)
         DB.___ZePart2Completed = True
     End Sub
 

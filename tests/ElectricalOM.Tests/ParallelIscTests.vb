@@ -1,0 +1,121 @@
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>The fault level of a switchboard whose feeds run in parallel: one from its supply and one from a way of the board beside it, or from two supplies.</summary>
+Public Class ParallelIscTests
+
+    Public Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        PublishDeviceLibrary()
+        WriteCircuitTypes()
+    End Sub
+
+    Private Shared Sub NoErrors(texts As List(Of String))
+        Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC") OrElse t.StartsWith("Error")), String.Join(vbLf, texts))
+    End Sub
+
+    Private Shared Sub AddSwitchSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
+        For Each n In {"switch_open_", "switch_close_"}
+            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
+            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
+            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
+            doc.Blocks.AddItem(b)
+            b.Update()
+        Next
+    End Sub
+
+    ''' <summary>The selected board's or supply's "Parallel operation" from the project's menu, the first entry ticked and OK.</summary>
+    Private Shared Function RunInParallel(project As Global.ElectricalOM.main) As List(Of String)
+        Return Answering(Of Global.ElectricalOM.SelectParallelSources)(
+            Sub() Invoke(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem_Click", Member(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem"), EventArgs.Empty),
+            Sub(f)
+                f.Controls.OfType(Of CheckedListBox)().Single().SetItemChecked(0, True)
+                f.BeginInvoke(New Action(Sub() f.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()))
+            End Sub)
+    End Function
+
+    ''' <summary>
+    ''' A switchboard on the supply given a second feed from a way of the distribution board beside
+    ''' it ("Install supply from ..."), its switch to that feed closed ("Make closed"), then both
+    ''' run in parallel ("Parallel operation"): recalculated, the board's fault level stays a
+    ''' number, no lower than from the way alone and no higher than the supply gives.
+    ''' </summary>
+    <Fact>
+    Public Sub BoardFedInParallelFromItsSupplyAndAWayHasAFiniteFaultLevel()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                AddSwitchSymbols(project._schematics_control.ActiveDoc)
+                project.TreeView1.SelectedNode = net.Supply
+                Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
+                Dim board = CType(net.Supply.Nodes(1), db)
+                project.TreeView1.SelectedNode = board
+                Invoke(project, "prepare_menu", board, True, True)
+                Dim functions = project.TreeView1.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Switchboard functions")
+                Dim install = functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install power supply")
+                Dim chosen = install.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install supply from ...")
+                texts.AddRange(Answering(Of Form)(Sub() chosen.PerformClick(), Nothing))
+                Dim pick = Application.OpenForms.OfType(Of PelmeRa.SupplySelectionX)().Single()
+                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of Button)(pick, "SelectButton").PerformClick(), Nothing))
+                Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
+                Dim port = CInt(CType(sb, Object).Atoms.Length) + 1
+                texts.AddRange(Answering(Of Form)(Sub() project._schematics_control._ptr_root._close_switch_action(sb, port, True), Nothing))
+                Dim fed = CType(sb.ActiveSwitchboard.TreeNode, db)
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                Dim fromTheWay = fed.maxIsc
+
+                project.TreeView1.SelectedNode = fed
+                texts.AddRange(RunInParallel(project))
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                NoErrors(texts)
+                Assert.Equal(2, fed.ParallelSwitchesCount)
+                Assert.True(fromTheWay > 0)
+                Assert.True(fed.maxIsc >= fromTheWay AndAlso fed.maxIsc <= net.Supply.imax1 * 1000, fed.maxIsc & " " & fromTheWay)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A switchboard given an immediate second supply, a generator, the two run in parallel from
+    ''' the supply's "Parallel operation": the board's fault level rises, but by no more than the
+    ''' generator gives at its own terminals, as each source is counted once.
+    ''' </summary>
+    <Fact>
+    Public Sub ParallelSuppliesCountEachSourceOnceAtTheBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net As New Network
+                texts.AddRange(Answering(Of Form)(Sub() net.Project = OpenProject(), Nothing))
+                texts.AddRange(Answering(Of Form)(Sub() net.Supply = InsertSupply(net.Project), Nothing))
+                Dim project = net.Project
+                AddSwitchSymbols(project._schematics_control.ActiveDoc)
+                project.TreeView1.SelectedNode = net.Supply
+                Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
+                Dim board = CType(net.Supply.Nodes(0), db)
+                project.TreeView1.SelectedNode = board
+                Click(project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
+                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripMenuItem)(project, "AllowMultisourcesToolStripMenuItem").PerformClick(), Nothing))
+                project.TreeView1.SelectedNode = board
+                Invoke(project, "prepare_menu", board, True, True)
+                Dim functions = project.TreeView1.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Switchboard functions")
+                Dim install = functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install power supply")
+                texts.AddRange(Answering(Of Form)(Sub() install.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install immediate power supply").PerformClick(), Nothing))
+                Dim generator = CType(project.TreeView1.Nodes(1), supply)
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                Dim alone = board.maxIsc
+
+                project.TreeView1.SelectedNode = net.Supply
+                texts.AddRange(RunInParallel(project))
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                NoErrors(texts)
+                Assert.Equal({net.Supply, generator}, net.Supply.ParallelNonIndenticalSources)
+                Dim u0 = board.VoltsThreePhase / Math.Sqrt(3)
+                Dim atGenerator = board.Cmax * u0 / Math.Sqrt(generator.Re_circuit ^ 2 + (generator.Xe_circuit * generator.FreqXMultiplier) ^ 2)
+                Assert.True(board.maxIsc > alone AndAlso board.maxIsc < alone + atGenerator, board.maxIsc & " " & alone & " " & atGenerator)
+            End Sub)
+    End Sub
+
+End Class
