@@ -207,6 +207,7 @@ Partial Public Class main
 					sp1.CTE = split_db.CTE
 					sp1._Description = SpareTxt
 					sp1.type = 1
+					sp1.Color = If(ind Mod 3 = 0, Color.Sienna, If(ind Mod 3 = 1, Color.Black, Color.Gray))
 					split_db.Nodes.Add(sp1)
 					element.SetNodeText(sp1, False, Nothing, False)
 				Next
@@ -253,6 +254,7 @@ Partial Public Class main
 				sp1.CTE = split_db.CTE
 				sp1._Description = SpareTxt
 				sp1.type = 1
+				sp1.Color = If(ind Mod 3 = 0, Color.Sienna, If(ind Mod 3 = 1, Color.Black, Color.Gray))
 				split_db.Nodes.Add(sp1)
 				element.SetNodeText(sp1, False, Nothing, False)
 			Next
