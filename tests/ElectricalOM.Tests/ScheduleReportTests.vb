@@ -80,4 +80,29 @@ Public Class ScheduleReportTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Excel reports, After diversity maximum demand: the board's row gives its kVA a phase
+    ''' (connected, diversified and design, a line each) under the fields the report fills; the
+    ''' single-phase circuit is on L1, so L1 carries more than L2.
+    ''' </summary>
+    <Fact>
+    Public Sub AdmdReportGivesTheBoardsKvaAPhase()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim board = CType(net.Supply.Nodes(0), db)
+                Dim sheets = Report(net.Project, "AfterDiversityMaximumDemandToolStripMenuItem", texts)
+                Dim rows = sheets(sheets.Keys.Single(Function(k) k.StartsWith("ADMD ")))
+                Dim header = rows.FindIndex(Function(r) r.StartsWith("Board|"))
+                Assert.True(header > 0, String.Join(vbLf, rows))
+                Assert.Equal({"L1 (kVA)", "L2 (kVA)", "L3 (kVA)"}, rows(header).Split("|"c).Skip(3).ToArray())
+                Dim cells = rows(header + 1).Split("|"c)
+                Assert.Equal(board.Description, cells(0))
+                Dim kva = cells.Skip(3).Select(Function(c) c.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) Double.Parse(x, Globalization.CultureInfo.InvariantCulture)).ToArray()).ToArray()
+                Assert.All(kva, Sub(k) Assert.Equal(3, k.Length))
+                Assert.True(kva(0)(0) > kva(1)(0) AndAlso kva(1)(0) > 0, String.Join(vbLf, rows))
+            End Sub)
+    End Sub
+
 End Class
