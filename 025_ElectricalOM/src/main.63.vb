@@ -144,6 +144,7 @@ Partial Public Class main
                         sp.CTE = new_db.CTE
                         sp._Description = SpareTxt
                         sp.type = TypeEnum.SinglePhase
+                        sp.Color = tempColor
                         new_db.Nodes.Add(sp)
                         element.SetNodeText(sp, False, Nothing, False)
                     Next
@@ -234,6 +235,7 @@ Partial Public Class main
                     new_db.Color = Drawing.Color.Sienna
                     TreeView1.SelectedNode.Nodes.Add(new_db)
                 End If
+                For Each sp As spare In new_db.Nodes : sp.Color = new_db._color : Next
                 ' The incomer earth handler runs after insertion, inside the same undo step as the
                 ' activation.
                 new_db.ExtendedTag.Source.IncomerEarthHandler()

@@ -105,4 +105,39 @@ Public Class ScheduleReportTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Excel reports, Split boards: two single-phase extension boards put on the board's L2 and L3
+    ''' ways. Each section's spare ways are on its own phase, and its schedule says so (their
+    ''' insert left them without a phase colour, so they said L1).
+    ''' </summary>
+    <Fact>
+    Public Sub SinglePhaseSectionsShowTheirSpareWaysOnTheirOwnPhase()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                Dim supply As supply = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = OpenProject(), Nothing))
+                texts.AddRange(Answering(Of Form)(Sub() supply = InsertSupply(project), Nothing))
+                project.TreeView1.SelectedNode = supply
+                Click(project, "TPNToolStripMenuItem_Click", "TPNToolStripMenuItem", texts)
+                Dim board = CType(supply.Nodes(0), db)
+                For Each way In {1, 2}
+                    project.TreeView1.SelectedNode = board.Nodes(way)
+                    Click(project, "PhNToolStripMenuItem1_Click", "EM1PhNToolStripMenuItem", texts)
+                Next
+                Dim sections = board.Nodes.OfType(Of db)().ToList()
+                Assert.Equal({"L2", "L3"}, sections.Select(Function(d) d.phaseForSwitchBoard).ToArray())
+                Dim rows = Report(project, "SplitBoardsToolStripMenuItem", texts)("1." & board.PrefixForExcelSpreadSheet)
+                Dim at = -1
+                For Each section In sections
+                    at = rows.FindIndex(at + 1, Function(r) r.StartsWith(section.Description & "|"))
+                    Assert.True(at > 0, String.Join(vbLf, rows))
+                    For way = 1 To 4
+                        Assert.StartsWith(way & "|" & section.phaseForSwitchBoard & "|", rows(at + 1 + way))
+                    Next
+                Next
+            End Sub)
+    End Sub
+
 End Class
