@@ -302,6 +302,15 @@ end_it:
             End If
 
             ArcFlashLabelsToolStripMenuItem.Checked = Not Me.ProjectData.ArcFlashLabelsHidden 'The checked property is the opposite
+            ' An opened project's calculation switches as it was saved (their handlers skip the opening).
+            If FromOpen Then
+                ΥπολογισμόςΤελικώνΚυκλωμάτωνToolStripMenuItem.Checked = ProjectData.Main_UseCalcsForFinalCircuits
+                ΔιάκρυσηΛειτουργίαςToolStripMenuItem.Checked = ProjectData.Main_UseDiscrimination
+                ToolStripMenuItemCalcsUseCurrentLimiting.Checked = ProjectData.Main_UseCurrentLimiting
+                UpstreamDFToolStripMenuItem.Checked = ProjectData.UpstreamDB_Diversity
+                ΠτώσηΤάσηςΣταΚυκλώματαΔιανομηςΜεΒάσηΤοΕπίπεδοΥπερφόρτωσηςΤουΜέσουΠροστασίαςToolStripMenuItem.Checked = ProjectData.Main_UseInForDBVDCalcs
+                AFDDsNotRequiredToolStripMenuItem.Checked = ProjectData.Main_AFDDsNotRequired
+            End If
 
             ' This is cleared before the layer and node selection below, so those changes are not
             ' handled as part of the project load.

@@ -206,6 +206,9 @@ Partial Public Class mainform
                 data = ElectricalOMCommon.Functions._GlobalData.ProjectsData(m)
                 ElectricalOMCommon.Functions._GlobalData.ProjectsData.Remove(m)
             End If
+            ' Its Shown reads the project's data (options, labels, calculation switches) inside Show under Mono: the data
+            ' goes back at its Load, which ShowNewForm's Show raises first.
+            If data IsNot Nothing Then AddHandler m.Load, Sub() ElectricalOMCommon.Functions._GlobalData.AddProjectData(data, m)
             ShowNewForm(m, e)
             If data IsNot Nothing Then ElectricalOMCommon.Functions._GlobalData.AddProjectData(data, m)
             Try

@@ -91,4 +91,40 @@ Public Class ProjectMenuJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The calculations menu's switches set in a project (each from its item) come back checked as they were
+    ''' when the saved project is opened again from its recent-files item.
+    ''' </summary>
+    <Fact>
+    Public Sub CalculationSwitchesComeBackWithTheSavedProject()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project = BuildNetwork(texts).Project
+                Dim items = {"ΥπολογισμόςΤελικώνΚυκλωμάτωνToolStripMenuItem", "ΔιάκρυσηΛειτουργίαςToolStripMenuItem", "ToolStripMenuItemCalcsUseCurrentLimiting",
+                             "UpstreamDFToolStripMenuItem", "ΠτώσηΤάσηςΣταΚυκλώματαΔιανομηςΜεΒάσηΤοΕπίπεδοΥπερφόρτωσηςΤουΜέσουΠροστασίαςToolStripMenuItem", "AFDDsNotRequiredToolStripMenuItem"}
+                Dim states = Function(m As Global.ElectricalOM.main) items.Select(Function(i) Ctl(Of ToolStripMenuItem)(m, i).Checked).ToList()
+                Dim before = states(project)
+                For Each i In items
+                    texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripMenuItem)(project, i).PerformClick(), Nothing))
+                Next
+                NoErrors(texts)
+                Dim saved = states(project)
+                Assert.Equal(before.Select(Function(c) Not c), saved)
+
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim path = IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-switches-" & Guid.NewGuid().ToString("N"))).FullName, "Switches.eom")
+                project.FILENAME_PATH = path
+                texts.AddRange(Answering(Of Form)(Sub() Invoke(window, "SaveToolStripMenuItem_Click", Member(window, "SaveFileToolStripMenuItem"), EventArgs.Empty), Nothing))
+                texts.AddRange(Answering(Of Form)(Sub() project.Close(), Nothing))
+                ' The calculation's own licence check ran again meanwhile: the state a passed check leaves.
+                Functions.stateVars("IsReg") = True
+                Dim recent = CType(Member(window, "FileMenu"), ToolStripMenuItem).DropDownItems("Shortcut1")
+                texts.AddRange(Answering(Of Form)(Sub() recent.PerformClick(), Nothing))
+                NoErrors(texts)
+                Dim reopened = window.MdiChildren.OfType(Of Global.ElectricalOM.main)().Single(Function(m) m.FILENAME_PATH = path)
+                Assert.Equal(saved, states(reopened))
+            End Sub)
+    End Sub
+
 End Class
