@@ -302,7 +302,7 @@ end_it:
             End If
 
             ArcFlashLabelsToolStripMenuItem.Checked = Not Me.ProjectData.ArcFlashLabelsHidden 'The checked property is the opposite
-            ' An opened project's calculation switches as it was saved (their handlers skip the opening).
+            ' An opened project's calculation switches and auto layout mode as it was saved (the handlers skip the opening).
             If FromOpen Then
                 ΥπολογισμόςΤελικώνΚυκλωμάτωνToolStripMenuItem.Checked = ProjectData.Main_UseCalcsForFinalCircuits
                 ΔιάκρυσηΛειτουργίαςToolStripMenuItem.Checked = ProjectData.Main_UseDiscrimination
@@ -310,6 +310,7 @@ end_it:
                 UpstreamDFToolStripMenuItem.Checked = ProjectData.UpstreamDB_Diversity
                 ΠτώσηΤάσηςΣταΚυκλώματαΔιανομηςΜεΒάσηΤοΕπίπεδοΥπερφόρτωσηςΤουΜέσουΠροστασίαςToolStripMenuItem.Checked = ProjectData.Main_UseInForDBVDCalcs
                 AFDDsNotRequiredToolStripMenuItem.Checked = ProjectData.Main_AFDDsNotRequired
+                ActiveAutoLayoutModeToolStripMenuItem.Checked = ProjectData.Main_AutoLayoutMode
             End If
 
             ' This is cleared before the layer and node selection below, so those changes are not

@@ -92,7 +92,7 @@ Public Class ProjectMenuJobTests
     End Sub
 
     ''' <summary>
-    ''' The calculations menu's switches set in a project (each from its item) come back checked as they were
+    ''' The calculations menu's switches and the schematics' auto layout mode set in a project (each from its item) come back as they were
     ''' when the saved project is opened again from its recent-files item.
     ''' </summary>
     <Fact>
@@ -102,7 +102,7 @@ Public Class ProjectMenuJobTests
                 Dim texts As New List(Of String)
                 Dim project = BuildNetwork(texts).Project
                 Dim items = {"ΥπολογισμόςΤελικώνΚυκλωμάτωνToolStripMenuItem", "ΔιάκρυσηΛειτουργίαςToolStripMenuItem", "ToolStripMenuItemCalcsUseCurrentLimiting",
-                             "UpstreamDFToolStripMenuItem", "ΠτώσηΤάσηςΣταΚυκλώματαΔιανομηςΜεΒάσηΤοΕπίπεδοΥπερφόρτωσηςΤουΜέσουΠροστασίαςToolStripMenuItem", "AFDDsNotRequiredToolStripMenuItem"}
+                             "UpstreamDFToolStripMenuItem", "ΠτώσηΤάσηςΣταΚυκλώματαΔιανομηςΜεΒάσηΤοΕπίπεδοΥπερφόρτωσηςΤουΜέσουΠροστασίαςToolStripMenuItem", "AFDDsNotRequiredToolStripMenuItem", "ActiveAutoLayoutModeToolStripMenuItem"}
                 Dim states = Function(m As Global.ElectricalOM.main) items.Select(Function(i) Ctl(Of ToolStripMenuItem)(m, i).Checked).ToList()
                 Dim before = states(project)
                 For Each i In items
