@@ -49,7 +49,7 @@ Public Class HangJobTests
 
     ''' <summary>The switch to the second feed closed, as its right click "Make closed" does (with undo and recalculation).</summary>
     Private Shared Sub CloseToTheSecondFeed(project As Global.ElectricalOM.main, sb As PelmeRa.Primitives.SwitchBoardOM, texts As List(Of String))
-        Dim port = CInt(CType(sb, Object).Atoms.Length) + 1
+        Dim port = CInt(CType(sb, Object).Atoms.Length) + 3
         texts.AddRange(Answering(Of Form)(Sub() project._schematics_control._ptr_root._close_switch_action(sb, port, True), Nothing))
     End Sub
 
@@ -91,9 +91,9 @@ Public Class HangJobTests
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
                 CloseToTheSecondFeed(net.Project, sb, texts)
                 NoErrors(texts)
-                Assert.Equal(1, sb.ActiveSupplyIndex)
+                Assert.Equal(3, sb.ActiveSupplyIndex)
                 Dim switches = CType(sb.Internal, PelmeRa.VDFTypes.MultiPowerSource)
-                Assert.True(switches._find_switch_opened(0) AndAlso switches._find_switch_closed(1))
+                Assert.True(switches._find_switch_opened(0) AndAlso switches._find_switch_closed(3))
                 Assert.Same(net.ThreePhase.Parent, sb.ActiveSwitchboard.TreeNode.Parent)
             End Sub)
     End Sub
@@ -120,7 +120,7 @@ Public Class HangJobTests
                 Assert.Equal({fed, board}, fed.ParallelSwitches)
                 For Each d In fed.ParallelSwitches
                     Dim switches = CType(CType(d.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM).Internal, PelmeRa.VDFTypes.MultiPowerSource)
-                    Assert.True(switches._find_switch_closed(0) AndAlso switches._find_switch_closed(1), d.Text)
+                    Assert.True(switches._find_switch_closed(0) AndAlso switches._find_switch_closed(3), d.Text)
                 Next
 
                 fed.ShowLength = Not board.ShowLength

@@ -61,7 +61,7 @@ Public Class ParallelIscTests
                 Dim pick = Application.OpenForms.OfType(Of PelmeRa.SupplySelectionX)().Single()
                 texts.AddRange(Answering(Of Form)(Sub() Ctl(Of Button)(pick, "SelectButton").PerformClick(), Nothing))
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
-                Dim port = CInt(CType(sb, Object).Atoms.Length) + 1
+                Dim port = CInt(CType(sb, Object).Atoms.Length) + 3
                 texts.AddRange(Answering(Of Form)(Sub() project._schematics_control._ptr_root._close_switch_action(sb, port, True), Nothing))
                 Dim fed = CType(sb.ActiveSwitchboard.TreeNode, db)
                 texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))

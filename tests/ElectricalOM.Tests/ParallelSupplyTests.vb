@@ -90,12 +90,12 @@ Public Class ParallelSupplyTests
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
                 Dim source = CType(generator.ExtendedTag, PelmeRa.Primitives.CircuitOM)
                 Assert.Equal(2, sb.Supplies.Modules.Length)
-                Assert.Equal(1, sb.Supplies.IndexOf(source))
+                Assert.Equal(3, sb.Supplies.IndexOf(source))
                 Assert.Same(CType(sb, PelmeRa.Primitives.CircuitOM).Document, source.Document)
                 Assert.False(CType(source.Internal, MiviTro.Professional.vdPrimaries.vdFigure).Deleted)
                 Dim switches = CType(sb.Internal, PelmeRa.VDFTypes.MultiPowerSource)
                 Assert.True(switches._find_switch_closed(0))
-                Assert.True(switches._find_switch_opened(1))
+                Assert.True(switches._find_switch_opened(3))
             End Sub)
     End Sub
 
@@ -133,7 +133,7 @@ Public Class ParallelSupplyTests
                 Assert.Equal({"Generator"}, listed)
                 Assert.Equal({net.Supply, generator}, net.Supply.ParallelNonIndenticalSources)
                 Dim switches = CType(CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM).Internal, PelmeRa.VDFTypes.MultiPowerSource)
-                Assert.True(switches._find_switch_closed(0) AndAlso switches._find_switch_closed(1))
+                Assert.True(switches._find_switch_closed(0) AndAlso switches._find_switch_closed(3))
                 Assert.True(board.maxIsc > alone, board.maxIsc & " " & alone)
                 Assert.Equal(board.maxIsc, net.ThreePhase.NonLimitedIscMaxStartingPoint)
             End Sub)
@@ -178,13 +178,13 @@ Public Class ParallelSupplyTests
                     NoErrors(texts)
                     ' The board's figure, with its switches, stands with the board's section that is fed.
                     Dim switches = Function() CType(sb.ActiveSwitchboard.Internal, PelmeRa.VDFTypes.MultiPowerSource)
-                    Assert.Equal(1, sb.ActiveSupplyIndex)
-                    Assert.True(switches()._find_switch_opened(0) AndAlso switches()._find_switch_closed(1))
+                    Assert.Equal(3, sb.ActiveSupplyIndex)
+                    Assert.True(switches()._find_switch_opened(0) AndAlso switches()._find_switch_closed(3))
 
                     texts.AddRange(Answering(Of Form)(Sub() Ctl(Of Button)(window, "ApplyConfigurationButton").PerformClick(), Nothing))
                     NoErrors(texts)
                     Assert.Equal(0, sb.ActiveSupplyIndex)
-                    Assert.True(switches()._find_switch_closed(0) AndAlso switches()._find_switch_opened(1))
+                    Assert.True(switches()._find_switch_closed(0) AndAlso switches()._find_switch_opened(3))
                 Finally
                     window.Close()
                 End Try

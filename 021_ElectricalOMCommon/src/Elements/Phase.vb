@@ -46,7 +46,6 @@ Public Enum Phase
     [L1_L2] = L1L2
     [Phase1_Phase2] = L1L2
     [First_Two] = L1L2
-    [TwoPhase] = L1L2
     [TwoPh] = L1L2
     [RT] = L1L3
     [Red_Blue] = L1L3
@@ -77,6 +76,8 @@ Public Enum Phase
     [ThreePhases] = L1L2L3
     [THREE_PHASE] = L1L2L3
     [All] = L1L2L3
+    ' The ways containers name the three-phase group so, beside their two-phase pairs.
+    [TwoPhase] = L1L2L3
     [AllPhases] = L1L2L3
     [Three_P_WithoutNeutral_OneByThreeQuarters] = L1L2L3
     [_2_3_4] = L1L2L3

@@ -6,7 +6,7 @@ Namespace Groups
 #Region " WaysContainer "
 	''' <summary>
 	''' Keeps an occupied flag per way alongside the store. The length is kept a multiple of three,
-	''' and a two-phase circuit takes a whole group of three ways.
+	''' and a three- or two-phase circuit takes a whole group of three ways.
 	''' </summary>
 	Partial Public Class WaysContainer(Of T As {Class, CircuitOM})
 		Inherits Container(Of T)
@@ -136,7 +136,7 @@ Namespace Groups
 #Region " Occupied "
 
 		''' <summary>
-		''' Rebuilds all flags from _store. A two-phase circuit marks its own way and the next two,
+		''' Rebuilds all flags from _store. A three- or two-phase circuit marks its own way and the next two,
 		''' and the loop skips past them so those spanned ways are not reset to False.
 		''' </summary>
 		Public Sub _reset_occupied() Implements _WaysContainer._reset_occupied
@@ -194,7 +194,7 @@ Namespace Groups
 					' The two extra ways must lie inside the container: idx 3 in 6 ways gives 5 <
 					' 6.
 					If (idx + 2 >= l) Then Return False
-					' A two-phase circuit must start a group of three (idx 0, 3, 6...) with both
+					' A three- or two-phase circuit must start a group of three (idx 0, 3, 6...) with both
 					' following ways free, e.g. Length 6: idx 3 is accepted, idx 4 is rejected.
 					If Not (idx Mod 3 = 0 And _occupied(idx + 1) = False And _occupied(idx + 2) = False) Then Return False
 				Case Else
@@ -233,7 +233,7 @@ Namespace Groups
 		End Property 'Item
 
 		''' <summary>
-		''' For two-phase circuits idx+2 must be within Length. Add gets this from _available_index;
+		''' For three- and two-phase circuits idx+2 must be within Length. Add gets this from _available_index;
 		''' Insert, Q and the Item setter do not check it.
 		''' </summary>
 		Protected Sub _add_occupied(ByVal idx As UInteger, ByVal phase As ElectricalOMCommon.Elements.Phase)
