@@ -25,17 +25,30 @@ Public Class HangJobTests
         Next
     End Sub
 
+    ''' <summary>The project's menu item for the node, the menu prepared as a right click on it prepares it: the item enabled, clicked.</summary>
+    Private Shared Function ClickOn(project As Global.ElectricalOM.main, node As TreeNode, item As String) As List(Of String)
+        project.TreeView1.SelectedNode = node
+        Invoke(project, "prepare_menu", node, True, True)
+        Dim menuItem = Ctl(Of ToolStripMenuItem)(project, item)
+        Assert.True(menuItem.Enabled, item & " on " & node.Text)
+        Return Answering(Of Form)(Sub() menuItem.PerformClick(), Nothing)
+    End Function
+
     ''' <summary>
-    ''' The network with a switchboard beside its distribution board, the switchboard given a second
-    ''' feed picked in the supply selection window ("Install supply from ..."): a way of the board.
+    ''' The network with a switchboard and a second distribution board on the ways of the first
+    ''' (its menu's Insert), the switchboard given a second feed picked in the supply selection
+    ''' window ("Install supply from ..."): a way of the second board.
     ''' </summary>
-    Private Shared Function FedFromTheBoard(texts As List(Of String), ByRef board As db) As Network
+    Friend Shared Function FedFromTheBoard(texts As List(Of String), ByRef board As db, ByRef second As db) As Network
         Dim net = BuildNetwork(texts)
         Dim project = net.Project
         AddSwitchSymbols(project._schematics_control.ActiveDoc)
-        project.TreeView1.SelectedNode = net.Supply
-        Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
-        board = CType(net.Supply.Nodes(1), db)
+        Dim main = CType(net.ThreePhase.Parent, db)
+        texts.AddRange(ClickOn(project, main, "SB3PhNToolStripMenuItem"))
+        board = main.Nodes.OfType(Of db)().Single(Function(d) d.isSwitchboard)
+        texts.AddRange(ClickOn(project, main, "TPNToolStripMenuItem"))
+        Dim way = main.Nodes.OfType(Of db)().Single(Function(d) Not d.isSwitchboard)
+        second = way
         project.TreeView1.SelectedNode = board
         Invoke(project, "prepare_menu", board, True, True)
         Dim functions = project.TreeView1.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Switchboard functions")
@@ -43,12 +56,13 @@ Public Class HangJobTests
         Dim chosen = install.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install supply from ...")
         texts.AddRange(Answering(Of Form)(Sub() chosen.PerformClick(), Nothing))
         Dim pick = Application.OpenForms.OfType(Of PelmeRa.SupplySelectionX)().Single()
+        pick.DistributionBoards.SelectedItem = pick.DistributionBoards.Items.Cast(Of Object)().Single(Function(x) x.ToString() = main.Description & " -> " & way.Description)
         texts.AddRange(Answering(Of Form)(Sub() Ctl(Of Button)(pick, "SelectButton").PerformClick(), Nothing))
         Return net
     End Function
 
     ''' <summary>The switch to the second feed closed, as its right click "Make closed" does (with undo and recalculation).</summary>
-    Private Shared Sub CloseToTheSecondFeed(project As Global.ElectricalOM.main, sb As PelmeRa.Primitives.SwitchBoardOM, texts As List(Of String))
+    Friend Shared Sub CloseToTheSecondFeed(project As Global.ElectricalOM.main, sb As PelmeRa.Primitives.SwitchBoardOM, texts As List(Of String))
         Dim port = CInt(CType(sb, Object).Atoms.Length) + 1
         texts.AddRange(Answering(Of Form)(Sub() project._schematics_control._ptr_root._close_switch_action(sb, port, True), Nothing))
     End Sub
@@ -56,9 +70,12 @@ Public Class HangJobTests
     ''' <summary>The board's "Parallel operation" from the project's menu, the first switch listed ticked and OK; gives the switches listed.</summary>
     Private Shared Function RunInParallel(project As Global.ElectricalOM.main, fed As db, texts As List(Of String)) As List(Of String)
         project.TreeView1.SelectedNode = fed
+        Invoke(project, "prepare_menu", fed, True, True)
+        Dim item = Ctl(Of ToolStripMenuItem)(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem")
+        Assert.True(item.Enabled)
         Dim listed As New List(Of String)
         texts.AddRange(Answering(Of Global.ElectricalOM.SelectParallelSources)(
-            Sub() Invoke(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem_Click", Member(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem"), EventArgs.Empty),
+            Sub() item.PerformClick(),
             Sub(f)
                 Dim list = f.Controls.OfType(Of CheckedListBox)().Single()
                 listed.AddRange(list.Items.Cast(Of Object)().Select(Function(x) x.ToString()))
@@ -86,15 +103,15 @@ Public Class HangJobTests
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
-                Dim board As db = Nothing
-                Dim net = FedFromTheBoard(texts, board)
+                Dim board As db = Nothing, second As db = Nothing
+                Dim net = FedFromTheBoard(texts, board, second)
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
                 CloseToTheSecondFeed(net.Project, sb, texts)
                 NoErrors(texts)
                 Assert.Equal(1, sb.ActiveSupplyIndex)
                 Dim switches = CType(sb.Internal, PelmeRa.VDFTypes.MultiPowerSource)
                 Assert.True(switches._find_switch_opened(0) AndAlso switches._find_switch_closed(1))
-                Assert.Same(net.ThreePhase.Parent, sb.ActiveSwitchboard.TreeNode.Parent)
+                Assert.Same(second, sb.ActiveSwitchboard.TreeNode.Parent)
             End Sub)
     End Sub
 
@@ -109,14 +126,14 @@ Public Class HangJobTests
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
-                Dim board As db = Nothing
-                Dim net = FedFromTheBoard(texts, board)
+                Dim board As db = Nothing, second As db = Nothing
+                Dim net = FedFromTheBoard(texts, board, second)
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
                 CloseToTheSecondFeed(net.Project, sb, texts)
                 Dim fed = CType(sb.ActiveSwitchboard.TreeNode, db)
                 Dim listed = RunInParallel(net.Project, fed, texts)
                 NoErrors(texts)
-                Assert.Equal({board.Text}, listed)
+                Assert.Equal({board.Description}, listed)
                 Assert.Equal({fed, board}, fed.ParallelSwitches)
                 For Each d In fed.ParallelSwitches
                     Dim switches = CType(CType(d.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM).Internal, PelmeRa.VDFTypes.MultiPowerSource)

@@ -26,9 +26,13 @@ Public Class ParallelIscTests
     End Sub
 
     ''' <summary>The selected board's or supply's "Parallel operation" from the project's menu, the first entry ticked and OK.</summary>
-    Private Shared Function RunInParallel(project As Global.ElectricalOM.main) As List(Of String)
+    Private Shared Function RunInParallel(project As Global.ElectricalOM.main, node As TreeNode) As List(Of String)
+        project.TreeView1.SelectedNode = node
+        Invoke(project, "prepare_menu", node, True, True)
+        Dim item = Ctl(Of ToolStripMenuItem)(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem")
+        Assert.True(item.Enabled)
         Return Answering(Of Global.ElectricalOM.SelectParallelSources)(
-            Sub() Invoke(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem_Click", Member(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem"), EventArgs.Empty),
+            Sub() item.PerformClick(),
             Sub(f)
                 f.Controls.OfType(Of CheckedListBox)().Single().SetItemChecked(0, True)
                 f.BeginInvoke(New Action(Sub() f.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()))
@@ -36,44 +40,32 @@ Public Class ParallelIscTests
     End Function
 
     ''' <summary>
-    ''' A switchboard on the supply given a second feed from a way of the distribution board beside
-    ''' it ("Install supply from ..."), its switch to that feed closed ("Make closed"), then both
-    ''' run in parallel ("Parallel operation"): recalculated, the board's fault level stays a
-    ''' number, no lower than from the way alone and no higher than the supply gives.
+    ''' A switchboard on the main board's ways given a second feed from a way of the distribution
+    ''' board beside it ("Install supply from ..."), its switch to that feed closed ("Make closed"), then both
+    ''' run in parallel ("Parallel operation"): recalculated, the board's fault level is no lower
+    ''' than from the way alone and no higher than at the main board both its feeds come from.
     ''' </summary>
     <Fact>
     Public Sub BoardFedInParallelFromItsSupplyAndAWayHasAFiniteFaultLevel()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
-                Dim net = BuildNetwork(texts)
+                Dim board As db = Nothing, second As db = Nothing
+                Dim net = HangJobTests.FedFromTheBoard(texts, board, second)
                 Dim project = net.Project
-                AddSwitchSymbols(project._schematics_control.ActiveDoc)
-                project.TreeView1.SelectedNode = net.Supply
-                Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
-                Dim board = CType(net.Supply.Nodes(1), db)
-                project.TreeView1.SelectedNode = board
-                Invoke(project, "prepare_menu", board, True, True)
-                Dim functions = project.TreeView1.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Switchboard functions")
-                Dim install = functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install power supply")
-                Dim chosen = install.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install supply from ...")
-                texts.AddRange(Answering(Of Form)(Sub() chosen.PerformClick(), Nothing))
-                Dim pick = Application.OpenForms.OfType(Of PelmeRa.SupplySelectionX)().Single()
-                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of Button)(pick, "SelectButton").PerformClick(), Nothing))
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
-                Dim port = CInt(CType(sb, Object).Atoms.Length) + 1
-                texts.AddRange(Answering(Of Form)(Sub() project._schematics_control._ptr_root._close_switch_action(sb, port, True), Nothing))
+                HangJobTests.CloseToTheSecondFeed(project, sb, texts)
                 Dim fed = CType(sb.ActiveSwitchboard.TreeNode, db)
                 texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
                 Dim fromTheWay = fed.maxIsc
 
-                project.TreeView1.SelectedNode = fed
-                texts.AddRange(RunInParallel(project))
+                texts.AddRange(RunInParallel(project, fed))
                 texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
                 NoErrors(texts)
                 Assert.Equal(2, fed.ParallelSwitchesCount)
                 Assert.True(fromTheWay > 0)
-                Assert.True(fed.maxIsc >= fromTheWay AndAlso fed.maxIsc <= net.Supply.imax1 * 1000, fed.maxIsc & " " & fromTheWay)
+                Dim upstream = CType(net.ThreePhase.Parent, db)
+                Assert.True(fed.maxIsc >= fromTheWay AndAlso fed.maxIsc <= upstream.maxIsc, fed.maxIsc & " " & fromTheWay & " " & upstream.maxIsc)
             End Sub)
     End Sub
 
@@ -107,8 +99,7 @@ Public Class ParallelIscTests
                 texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
                 Dim alone = board.maxIsc
 
-                project.TreeView1.SelectedNode = net.Supply
-                texts.AddRange(RunInParallel(project))
+                texts.AddRange(RunInParallel(project, net.Supply))
                 texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
                 NoErrors(texts)
                 Assert.Equal({net.Supply, generator}, net.Supply.ParallelNonIndenticalSources)
