@@ -54,6 +54,7 @@ Public Class HangJobTests
         Dim functions = project.TreeView1.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Switchboard functions")
         Dim install = functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install power supply")
         Dim chosen = install.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Text = "Install supply from ...")
+        Assert.True(chosen.Enabled)
         texts.AddRange(Answering(Of Form)(Sub() chosen.PerformClick(), Nothing))
         Dim pick = Application.OpenForms.OfType(Of PelmeRa.SupplySelectionX)().Single()
         pick.DistributionBoards.SelectedItem = pick.DistributionBoards.Items.Cast(Of Object)().Single(Function(x) x.ToString() = main.Description & " -> " & way.Description)

@@ -31,12 +31,23 @@ Public Class ParallelIscTests
         Invoke(project, "prepare_menu", node, True, True)
         Dim item = Ctl(Of ToolStripMenuItem)(project, "ΠαράλληληΛειτουργίαΠηγώνToolStripMenuItem")
         Assert.True(item.Enabled)
-        Return Answering(Of Global.ElectricalOM.SelectParallelSources)(
+        Dim failed As New List(Of String)
+        Dim texts = Answering(Of Global.ElectricalOM.SelectParallelSources)(
             Sub() item.PerformClick(),
             Sub(f)
                 f.Controls.OfType(Of CheckedListBox)().Single().SetItemChecked(0, True)
-                f.BeginInvoke(New Action(Sub() f.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()))
+                f.BeginInvoke(New Action(
+                    Sub()
+                        Try
+                            f.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
+                        Catch ex As Exception
+                            ' Left open, the dialog would hold the test.
+                            failed.Add("EXC OK " & ex.ToString())
+                            f.Close()
+                        End Try
+                    End Sub))
             End Sub)
+        Return texts.Concat(failed).ToList()
     End Function
 
     ''' <summary>

@@ -192,32 +192,24 @@ Public Class ParallelSupplyTests
     End Sub
 
     ''' <summary>
-    ''' A switchboard given a second feed picked in the supply selection window ("Install supply
-    ''' from ..."): a way of the distribution board beside it; the board is then fed from both.
+    ''' A switchboard on the main board's ways given a second feed picked in the supply selection
+    ''' window ("Install supply from ..."): a way of the distribution board beside it; the board is
+    ''' then fed from both.
     ''' </summary>
     <Fact>
     Public Sub BoardFedFromAPickedSecondSupply()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
-                Dim net = BuildNetwork(texts)
-                Dim project = net.Project
-                AddSwitchSymbols(project._schematics_control.ActiveDoc)
-                project.TreeView1.SelectedNode = net.Supply
-                Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
-                Dim board = CType(net.Supply.Nodes(1), db)
-                texts.AddRange(InstallSupply(project, board, "Install supply from ..."))
-                Dim pick = Application.OpenForms.OfType(Of PelmeRa.SupplySelectionX)().Single()
-                Dim source = CType(net.ThreePhase.Parent, db)
-                Assert.Equal({"Supply -> " & source.Description}, pick.DistributionBoards.Items.Cast(Of Object)().Select(Function(x) x.ToString()).ToArray())
-                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of Button)(pick, "SelectButton").PerformClick(), Nothing))
+                Dim board As db = Nothing, source As db = Nothing
+                HangJobTests.FedFromTheBoard(texts, board, source)
                 NoErrors(texts)
 
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
                 Assert.Equal(2, sb.Supplies.Modules.Length)
                 Assert.Same(source.ExtendedTag, sb.Supplies.Modules(1))
                 ' The board's way: three spare ways of the distribution board, one a line, now feed it.
-                Assert.Equal(3, source.Nodes.Cast(Of TreeNode)().Count(Function(n) n.Text.EndsWith("==> " & board.Text)))
+                Assert.Equal(3, source.Nodes.Cast(Of TreeNode)().Count(Function(n) n.Text.EndsWith("==> " & board.Description)))
             End Sub)
     End Sub
 
