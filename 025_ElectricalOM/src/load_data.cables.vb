@@ -145,7 +145,44 @@ Partial Public Module load_data
         Global.ElectricalOM.load_elandcables.load_cable_NYY_Eland(c)
         Global.ElectricalOM.load_vodafone_cables.load_cables_VodafoneUK(c)
         Global.ElectricalOM.load_vodafone_cables.load_cables_VodafoneUK_1_Pair(c)
+        ' The code new circuits and boards name (cable_code PVC70/S/Cu), found by code (getCable).
+        load_cable_PVC70_S_Cu(c)
         Return c
     End Function
+
+    ''' <summary>
+    ''' The single-core PVC cable new circuits and boards take. The base catalogue the installer
+    ''' ships is not in the sources; this entry takes its values from the cables whose table values
+    ''' are PVC70/S/Cu's (6491X H07V-R in the Cleveland list, 6181Y): tables 4D1, temperatures and
+    ''' k values, and as methods those the method tables give PVC70/S/Cu.
+    ''' </summary>
+    Private Sub load_cable_PVC70_S_Cu(cables As Hashtable)
+        Dim cable As New Hashtable
+        cables.Add(cables.Count, cable)
+        cable.Add("description", "Single core PVC insulated, 70°C")
+        cable.Add("description_en", "Single core PVC insulated, 70°C")
+        cable.Add("description_new", "Single core PVC insulated, 70°C")
+        cable.Add("description_new_en", "Single core PVC insulated, 70°C")
+        cable.Add("short_description", "PVC70/S/Cu")
+        cable.Add("element", "Cu")
+        cable.Add("core", "S")
+        cable.Add("max_temperature1", 160)
+        cable.Add("max_temperature2", 140)
+        cable.Add("min_temperature", 20)
+        cable.Add("normal_temperature", 70)
+        cable.Add("k1_PhaseFault", 115)
+        cable.Add("k2_PhaseFault", 103)
+        cable.Add("table", "4D1")
+        cable.Add("table_A", "4D1A")
+        cable.Add("table_V", "4D1B")
+        cable.Add("table_DC", "4D1B_DC")
+        cable.Add("code", "PVC70/S/Cu")
+        cable.Add("cpc_default", False)
+        cable.Add("armour", "Όχι") : cable.Add("armour_en", "No")
+        cable.Add("insulation", "PVC")
+        cable.Add("form_code", "A")
+        cable.Add("categories", New Integer() {1, 2, 3, 4, 5, 6, 7, 8})
+        cable.Add("methods", New String() {"D4_1", "D4_2", "D4_5", "D4_6", "D4_7", "D4_8", "D4_9", "D4_10", "C3_1", "C3_2", "G7_1", "G7_2", "H8_1", "H8_2", "H8_12", "H8_13", "H8_10", "H8_11", "H8_16", "H8_17", "I9_1", "I9_2", "J10_1", "J10_2", "A1_1", "A1_2", "A1_3", "A1_36", "A1_37", "A1_38", "A1_29", "A1_30", "A1_31", "K11_31", "K11_1", "K11_2", "K11_3", "K11_32", "K11_33", "K11_34", "K11_35", "K11_36", "K11_37", "K11_38", "K11_39", "K11_40", "K11_41", "K11_42", "C3_7", "C3_8", "C3_9", "C3_10", "C3_11", "C3_12", "C3_13", "C3_14", "C3_15", "C3_16", "H8_14", "H8_15", "C3_17", "C3_18", "C3_19", "C3_20", "C3_21", "C3_22", "A1_32", "A1_33", "A1_34", "A1_35"})
+    End Sub
 
 End Module

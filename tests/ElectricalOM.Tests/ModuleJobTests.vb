@@ -175,7 +175,6 @@ Public Class ModuleJobTests
                 ' The state a licence with the Revit link leaves (main window's licence loop).
                 SetMember(project, "RevitAddInEnabled", True)
                 GlobalData.RevitEnabled = True
-                Dim addedCable As Boolean
                 Try
                     Dim link = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-revit-" & Guid.NewGuid().ToString("N"))).FullName
                     project.ProjectData.Revit_LinkPath = link
@@ -191,11 +190,6 @@ Public Class ModuleJobTests
                     Assert.Equal({"1021", "1022", "1024"}, board.Nodes.Cast(Of element)().Select(Function(n) n.Rvt_Key).ToArray())
                     Assert.Contains("LED 20W", CType(board.Nodes(0), element).Description)
 
-                    ' The single-core PVC cable the circuits take by default, as the cable catalogue holds it.
-                    addedCable = Electrical2OMeditionFunctions.getCable("PVC70/S/Cu") Is Nothing
-                    If addedCable Then
-                        Electrical2OMeditionFunctions.CableCodes("PVC70/S/Cu") = New Hashtable From {{"code", "PVC70/S/Cu"}, {"description" & lang, "Single core PVC insulated, 70°C"}, {"element", "Cu"}}
-                    End If
                     texts.Clear()
                     texts.AddRange(Confirming(Sub() Invoke(project, "ExportResultsToRevitToolStripMenuItem_Click", Member(project, "ExportResultsToRevitToolStripMenuItem"), EventArgs.Empty)))
                     Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
@@ -225,7 +219,6 @@ Public Class ModuleJobTests
                     Assert.False(IO.File.Exists(IO.Path.Combine(link, "eom_rvt_msg.xml")))
                 Finally
                     GlobalData.RevitEnabled = False
-                    If addedCable Then Electrical2OMeditionFunctions.CableCodes.Remove("PVC70/S/Cu")
                 End Try
             End Sub)
     End Sub

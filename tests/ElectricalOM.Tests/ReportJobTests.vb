@@ -25,30 +25,20 @@ Public Class ReportJobTests
                 Dim rv = net.Project.Reportview1
                 ' The state a passed licence check leaves: export is refused in demo.
                 SetLicence("Licensed")
-                ' The default single-core PVC cable the circuits take is not in the sources' cable
-                ' catalogue (the analytical calculations read its entry): the entry as the catalogue holds it.
-                Dim addedCable = Electrical2OMeditionFunctions.getCable("PVC70/S/Cu") Is Nothing
-                If addedCable Then
-                    Electrical2OMeditionFunctions.CableCodes("PVC70/S/Cu") = New Hashtable From {{"code", "PVC70/S/Cu"}, {"description" & lang, "Single core PVC insulated, 70°C"}, {"element", "Cu"}}
-                End If
                 Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-reports-" & Guid.NewGuid().ToString("N"))).FullName
                 Dim reports = CType(Member(rv, "TreeView1"), TreeView).Nodes.Count - 2
-                Try
-                    Dim button = CType(Member(rv, "ToolStrip1"), ToolStrip).Items("ToolStripButtonExportPdfPerReport")
-                    texts.AddRange(Answering(Of Form)(Sub() button.PerformClick(),
-                        Sub(wizard)
-                            ' All reports, the folder, then through the pages to Finish.
-                            CType(Member(wizard, "ButtonAll"), Button).PerformClick()
-                            CType(Member(wizard, "FolderEdit"), Control).Text = folder
-                            Dim buttons = Descendants(CType(Member(wizard, "WizardControl1"), Control)).OfType(Of Button)().ToList()
-                            For i = 1 To 3
-                                buttons.First(Function(b) b.Text = "Next >").PerformClick()
-                            Next
-                            buttons.First(Function(b) b.Text = "Finish").PerformClick()
-                        End Sub))
-                Finally
-                    If addedCable Then Electrical2OMeditionFunctions.CableCodes.Remove("PVC70/S/Cu")
-                End Try
+                Dim button = CType(Member(rv, "ToolStrip1"), ToolStrip).Items("ToolStripButtonExportPdfPerReport")
+                texts.AddRange(Answering(Of Form)(Sub() button.PerformClick(),
+                    Sub(wizard)
+                        ' All reports, the folder, then through the pages to Finish.
+                        CType(Member(wizard, "ButtonAll"), Button).PerformClick()
+                        CType(Member(wizard, "FolderEdit"), Control).Text = folder
+                        Dim buttons = Descendants(CType(Member(wizard, "WizardControl1"), Control)).OfType(Of Button)().ToList()
+                        For i = 1 To 3
+                            buttons.First(Function(b) b.Text = "Next >").PerformClick()
+                        Next
+                        buttons.First(Function(b) b.Text = "Finish").PerformClick()
+                    End Sub))
                 Dim message = texts.Single(Function(t) t.Contains(" PDF file(s) saved in "))
                 Assert.DoesNotContain("Not saved", message)
                 Dim files = IO.Directory.GetFiles(folder, "*.pdf").ToDictionary(Function(f) IO.Path.GetFileNameWithoutExtension(f))
