@@ -200,17 +200,16 @@ Partial Public Class mainform
             m.Dispose()
             FixBeta(fileName)
         Else
-            ' The project data was attached under the new window: ShowNewForm adds it again.
+            ' The project data was attached under the new window: ShowNewForm adds a blank one, so it is taken off
+            ' here and goes back at the window's Load, which ShowNewForm's Show raises before Shown (under Mono
+            ' inside Show) reads it (options, labels, calculation switches).
             Dim data As ProjectData = Nothing
             If ElectricalOMCommon.Functions._GlobalData.ProjectsData.ContainsKey(m) Then
                 data = ElectricalOMCommon.Functions._GlobalData.ProjectsData(m)
                 ElectricalOMCommon.Functions._GlobalData.ProjectsData.Remove(m)
             End If
-            ' Its Shown reads the project's data (options, labels, calculation switches) inside Show under Mono: the data
-            ' goes back at its Load, which ShowNewForm's Show raises first.
             If data IsNot Nothing Then AddHandler m.Load, Sub() ElectricalOMCommon.Functions._GlobalData.AddProjectData(data, m)
             ShowNewForm(m, e)
-            If data IsNot Nothing Then ElectricalOMCommon.Functions._GlobalData.AddProjectData(data, m)
             Try
                 File.WriteAllText(fileName & ".eomaccess", LicenseManager.pc_name())
             Catch ex As Exception

@@ -11,44 +11,6 @@ Public Class DisconnectJobTests
         WriteCircuitTypes()
     End Sub
 
-    ''' <summary>Plain figures under the switch symbols' names (the open and closed switch a board's feed draws), which the plain symbol library lacks.</summary>
-    Private Shared Sub AddSwitchSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
-        For Each n In {"switch_open_", "switch_close_"}
-            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
-            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
-            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-            doc.Blocks.AddItem(b)
-            b.Update()
-        Next
-    End Sub
-
-    ''' <summary>Runs the action answering the program's message boxes with OK; gives the boxes' texts and any error let out.</summary>
-    Private Shared Function Confirming(action As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim idle As EventHandler =
-            Sub(s, e)
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToList()
-                    If f.GetType().Name = "MessageBoxForm" Then
-                        texts.Add(f.Text & ": " & CStr(Member(f, "msgbox_text")))
-                        Dim b = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = "OK")
-                        If b IsNot Nothing Then b.PerformClick() Else f.Close()
-                    ElseIf f.GetType().Name = "UnhandleExceptionMessage" Then
-                        texts.Add("Unhandled: " & Member(f, "exeption").ToString())
-                        f.Close()
-                    End If
-                Next
-            End Sub
-        AddHandler Application.Idle, idle
-        Try
-            action()
-        Catch ex As Exception
-            texts.Add("EXC " & ex.ToString())
-        Finally
-            RemoveHandler Application.Idle, idle
-        End Try
-        Return texts
-    End Function
-
     ''' <summary>The named item of the tree's right-click menu as a right click on the node prepares it; it must be enabled.</summary>
     Private Shared Function RightClickItem(project As Global.ElectricalOM.main, node As Tree.TreeNode, item As String) As ToolStripMenuItem
         project.TreeView1.SelectedNode = node
@@ -79,7 +41,7 @@ Public Class DisconnectJobTests
 
                 Dim disconnect = RightClickItem(project, sb, "FloatingToolStripMenuItem")
                 Assert.Equal("Disconnect", disconnect.Text)
-                texts.AddRange(Confirming(Sub() disconnect.PerformClick()))
+                texts.AddRange(CableListJobTests.Confirming(Sub() disconnect.PerformClick()))
                 Assert.Equal({"Message: Please confirm Disconnect"}, texts)
                 texts.Clear()
                 ' The board stands on its own section now, under the disconnected supply.
@@ -89,12 +51,12 @@ Public Class DisconnectJobTests
                 Assert.DoesNotContain(board.Nodes.Cast(Of Tree.TreeNode)(), Function(n) TypeOf n Is db)
 
                 Dim reconnect = RightClickItem(project, orphan, "ToolStripMenuItemRecconectOrph")
-                texts.AddRange(Confirming(Sub() reconnect.PerformClick()))
+                texts.AddRange(CableListJobTests.Confirming(Sub() reconnect.PerformClick()))
                 Assert.True(texts.Count = 0, String.Join(vbLf, texts))
                 Dim chooser = Application.OpenForms.OfType(Of PelmeRa.SupplySelectionX)().Single()
                 Dim boards = Ctl(Of ListBox)(chooser, "DistributionBoards")
                 boards.SelectedIndex = boards.Items.Cast(Of Object)().ToList().FindIndex(Function(i) CType(i, PelmeRa.SupplySelectionX.DistributionBoardItem)._distribution_board Is board.ExtendedTag)
-                texts.AddRange(Confirming(Sub() Ctl(Of Button)(chooser, "SelectButton").PerformClick()))
+                texts.AddRange(CableListJobTests.Confirming(Sub() Ctl(Of Button)(chooser, "SelectButton").PerformClick()))
                 Assert.True(texts.Count = 0, String.Join(vbLf, texts))
                 Assert.False(CType(orphan.ExtendedTag, PelmeRa.Primitives.GroupOM).Orphaned)
                 Assert.Same(board, orphan.Parent)

@@ -234,6 +234,17 @@ Friend Module Registered
         Return net
     End Function
 
+    ''' <summary>Plain blocks for the switch symbols a board's supply switches insert (the program's symbol file, which the installer ships, has them).</summary>
+    Sub AddSwitchSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
+        For Each n In {"switch_open_", "switch_close_"}
+            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
+            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
+            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
+            doc.Blocks.AddItem(b)
+            b.Update()
+        Next
+    End Sub
+
 End Module
 
 Friend Class Network

@@ -15,16 +15,6 @@ Public Class HangJobTests
         Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC") OrElse t.StartsWith("Error")), String.Join(vbLf, texts))
     End Sub
 
-    Private Shared Sub AddSwitchSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
-        For Each n In {"switch_open_", "switch_close_"}
-            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
-            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
-            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-            doc.Blocks.AddItem(b)
-            b.Update()
-        Next
-    End Sub
-
     ''' <summary>The project's menu item for the node, the menu prepared as a right click on it prepares it: the item enabled, clicked.</summary>
     Private Shared Function ClickOn(project As Global.ElectricalOM.main, node As TreeNode, item As String) As List(Of String)
         project.TreeView1.SelectedNode = node

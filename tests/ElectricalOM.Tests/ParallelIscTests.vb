@@ -15,16 +15,6 @@ Public Class ParallelIscTests
         Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC") OrElse t.StartsWith("Error")), String.Join(vbLf, texts))
     End Sub
 
-    Private Shared Sub AddSwitchSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
-        For Each n In {"switch_open_", "switch_close_"}
-            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
-            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
-            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-            doc.Blocks.AddItem(b)
-            b.Update()
-        Next
-    End Sub
-
     ''' <summary>The selected board's or supply's "Parallel operation" from the project's menu, the first entry ticked and OK.</summary>
     Private Shared Function RunInParallel(project As Global.ElectricalOM.main, node As TreeNode) As List(Of String)
         project.TreeView1.SelectedNode = node

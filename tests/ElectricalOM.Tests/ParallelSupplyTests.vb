@@ -15,17 +15,6 @@ Public Class ParallelSupplyTests
         Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC") OrElse t.StartsWith("Error")), String.Join(vbLf, texts))
     End Sub
 
-    ''' <summary>Plain blocks for the switch symbols a board's supply switches insert (the program's symbol file, which the installer ships, has them).</summary>
-    Private Shared Sub AddSwitchSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
-        For Each n In {"switch_open_", "switch_close_"}
-            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
-            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
-            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-            doc.Blocks.AddItem(b)
-            b.Update()
-        Next
-    End Sub
-
     ''' <summary>
     ''' A supply with a main switchboard (from the supply's menu item) and a three-phase circuit on
     ''' it; multi sources ticked in the Operations menu, so each supply stands in the tree.
