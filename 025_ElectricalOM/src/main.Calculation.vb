@@ -22,7 +22,9 @@ Partial Public Class main
         ' The board's own diversity applies to the load summed from its circuits.
         Dim k() As Double = {1, 1, 1}
         If DB.AllowDiversity Then k = New Double() {DB.DF_L1, DB.DF_L2, DB.DF_L3}
-        Dim upsToSinglePhase As Boolean = DB.IsUPS AndAlso DB.isUPS3phTo1ph
+        ' A three-phase UPS with a single-phase output, and a three-phase rectifier or PV inverter
+        ' with its DC circuits and strings, draw their circuits' load from all three input lines.
+        Dim upsToSinglePhase As Boolean = (DB.IsUPS AndAlso DB.isUPS3phTo1ph) OrElse (DB.IsRectifier AndAlso DB.type = 3)
 
         For Each child As ElectricalOMCommon.Tree.TreeNode In DB.Nodes
             If TypeOf child Is spare Then Continue For
@@ -66,7 +68,7 @@ Partial Public Class main
             AddFCExportCurrent(DB, el)
             Dim kva As Double = el.getkva()
             If upsToSinglePhase Then
-                ' A single-phase output of a three-phase UPS draws a third of it from each input line.
+                ' A third from each input line (a PV string's as generation).
                 AddUPS3ph1PhLoad(DB, kva / 3, el)
                 Continue For
             End If

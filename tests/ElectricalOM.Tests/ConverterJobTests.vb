@@ -1,0 +1,227 @@
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>The project window's converters: an AC/DC rectifier with DC circuits, a solar PV inverter with its strings, a DC/DC converter and a DC/AC inverter, each inserted from its menu item.</summary>
+Public Class ConverterJobTests
+
+    Public Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        PublishDeviceLibrary()
+        WriteCircuitTypes()
+    End Sub
+
+    Private Shared Sub NoErrors(texts As List(Of String))
+        Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC") OrElse t.StartsWith("Error")), String.Join(vbLf, texts))
+    End Sub
+
+    ''' <summary>The project's menu item for the node, the menu prepared as a right click on it prepares it: the item enabled, clicked.</summary>
+    Private Shared Function ClickOn(project As Global.ElectricalOM.main, node As TreeNode, item As String) As List(Of String)
+        project.TreeView1.SelectedNode = node
+        Invoke(project, "prepare_menu", node, True, True)
+        Dim menuItem = Ctl(Of ToolStripMenuItem)(project, item)
+        Assert.True(menuItem.Enabled, item & " on " & node.Text)
+        Dim texts = Answering(Of Form)(Sub() menuItem.PerformClick(), Nothing)
+        ' The calculation after the insert takes the registration away without a stored serial (see EditingTests).
+        Functions.stateVars("IsReg") = True
+        Return texts
+    End Function
+
+    Private Shared Function Enabled(project As Global.ElectricalOM.main, node As TreeNode, item As String) As Boolean
+        project.TreeView1.SelectedNode = node
+        Invoke(project, "prepare_menu", node, True, True)
+        Return Ctl(Of ToolStripMenuItem)(project, item).Enabled
+    End Function
+
+    Private Shared Function Connected(d As db) As Double
+        Return d.LOAD_L1 + d.LOAD_L2 + d.LOAD_L3
+    End Function
+
+    Private Shared Sub Calculate(project As Global.ElectricalOM.main, texts As List(Of String))
+        texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+        Functions.stateVars("IsReg") = True
+    End Sub
+
+    ''' <summary>
+    ''' The three-phase AC/DC rectifier on the distribution board: a rectifier board with its figure
+    ''' and a 48 V DC output that offers DC circuits only; a circuit hung on it is DC at 48 V, and
+    ''' after the calculation its load is the rectifier's, drawn equally from its three lines, which
+    ''' the board feeding it carries.
+    ''' </summary>
+    <Fact>
+    Public Sub RectifierFeedsADcCircuit()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Functions.stateVars("IsReg") = True
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                texts.AddRange(ClickOn(project, board, "ACToDC3PHToolStripMenuItem"))
+                NoErrors(texts)
+                Dim rect = board.Nodes.OfType(Of db)().Single()
+                Assert.True(rect.IsRectifierACtoDC)
+                Assert.Equal("Rectifier", rect.kind_description)
+                Assert.Equal(3, rect.type)
+                Assert.Equal(48.0, rect.TransformerVoltsPhase)
+                Assert.NotNull(rect.ExtendedTag)
+                Assert.False(Enabled(project, rect, "ThreePhElementToolStripMenuItem"))
+
+                Calculate(project, texts)
+                Dim before = Connected(board)
+                texts.AddRange(ClickOn(project, rect, "SinglePhElementToolStripMenuItem"))
+                Calculate(project, texts)
+                NoErrors(texts)
+                Dim dc = CType(rect.Nodes(0), element)
+                Assert.True(dc.DC)
+                Assert.Equal(48.0, dc.VoltsPhase)
+                Assert.Equal(dc.watt / 48, dc.Ib, 6)
+                Assert.Equal(dc.watt / 1000, Connected(rect), 6)
+                Assert.Equal(dc.watt / 3 / rect.VoltsPhase, rect.IB_L1, 6)
+                Assert.Equal(rect.IB_L1, rect.IB_L2, 6)
+                Assert.Equal(rect.IB_L1, rect.IB_L3, 6)
+                Assert.Equal(rect.IB_L1, rect.Ib, 6)
+                Assert.Equal(before + Connected(rect), Connected(board), 6)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The single-phase AC/DC rectifier takes the board's first free way, like the other
+    ''' single-phase switchboards, with a DC output.
+    ''' </summary>
+    <Fact>
+    Public Sub SinglePhaseRectifierTakesAFreeWay()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Functions.stateVars("IsReg") = True
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                Assert.IsType(Of spare)(board.Nodes(2))
+                texts.AddRange(ClickOn(project, board, "PhACToDC1PhToolStripMenuItem"))
+                NoErrors(texts)
+                Dim rect = Assert.IsType(Of db)(board.Nodes(2))
+                Assert.True(rect.IsRectifierACtoDC)
+                Assert.Equal(1, rect.type)
+                Assert.False(rect.DC)
+                texts.AddRange(ClickOn(project, rect, "SinglePhElementToolStripMenuItem"))
+                NoErrors(texts)
+                Assert.True(CType(rect.Nodes(0), element).DC)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The three-phase solar PV inverter on the board and the single-phase one on its free way:
+    ''' bidirectional inverter boards whose circuits are solar PV strings (DC); after the
+    ''' calculation the three-phase inverter books its string's power as generation, a third on
+    ''' each line, and both inverters carry a current.
+    ''' </summary>
+    <Fact>
+    Public Sub SolarInvertersTakePvStrings()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Functions.stateVars("IsReg") = True
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                texts.AddRange(ClickOn(project, board, "ToolStripMenuItemACDCInverterTP"))
+                texts.AddRange(ClickOn(project, board, "ToolStripMenuItemACDCInverterSP"))
+                NoErrors(texts)
+                Dim three = board.Nodes.OfType(Of db)().Single(Function(d) d.type = 3)
+                Dim one = Assert.IsType(Of db)(board.Nodes(2))
+                For Each inverter In {three, one}
+                    Assert.True(inverter.IsRectifierInverter)
+                    Assert.Equal("Solar PV Inverter", inverter.kind_description)
+                    Assert.True(inverter.BiDir)
+                    Assert.NotNull(inverter.InvProperties)
+                    Assert.Equal(net.Supply.VoltsPhase, inverter.TransformerVoltsPhase)
+                    Assert.NotNull(inverter.ExtendedTag)
+                    texts.AddRange(ClickOn(project, inverter, "SinglePhElementToolStripMenuItem"))
+                    NoErrors(texts)
+                    Dim pv = CType(inverter.Nodes(0), element)
+                    Assert.Equal("888", pv.kind)
+                    Assert.True(pv.DC)
+                    Assert.True(pv.InverterLoad)
+                Next
+                Calculate(project, texts)
+                NoErrors(texts)
+                Assert.All({three, one}, Sub(inverter) Assert.True(inverter.Ib > 0, inverter.Text))
+                Dim watts = CType(three.Nodes(0), element).getWatts()
+                Assert.Equal({watts / 3, watts / 3, watts / 3}, {three.RENEW_L1_W, three.RENEW_L2_W, three.RENEW_L3_W})
+                Assert.Equal(0.0, three.LOAD_L1_W + three.LOAD_L2_W + three.LOAD_L3_W)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The DC/DC converter on a rectifier's DC output: a converter board, DC on both sides; its
+    ''' DC circuit's current is the converter's and the rectifier carries both.
+    ''' </summary>
+    <Fact>
+    Public Sub DcDcConverterOnARectifier()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Functions.stateVars("IsReg") = True
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                texts.AddRange(ClickOn(project, board, "ACToDC3PHToolStripMenuItem"))
+                Dim rect = board.Nodes.OfType(Of db)().Single()
+                texts.AddRange(ClickOn(project, rect, "DCtoDCToolStripMenuItem"))
+                NoErrors(texts)
+                Dim conv = rect.Nodes.OfType(Of db)().Single()
+                Assert.True(conv.IsRectifierDCtoDC)
+                Assert.Equal("Converter", conv.kind_description)
+                Assert.True(conv.DC)
+                Assert.NotNull(conv.ExtendedTag)
+                texts.AddRange(ClickOn(project, conv, "SinglePhElementToolStripMenuItem"))
+                Calculate(project, texts)
+                NoErrors(texts)
+                Dim dc = CType(conv.Nodes(0), element)
+                Assert.True(dc.DC)
+                Assert.Equal(dc.Ib, conv.Ib, 6)
+                Assert.Equal(Connected(conv), Connected(rect), 6)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The DC/AC inverter on a rectifier's DC output: an inverter board (DC input) whose output
+    ''' is AC at 230 V; it takes switchboards, not circuits; a circuit on a switchboard under it
+    ''' is AC, and the inverter draws its load as a DC current at its 48 V input.
+    ''' </summary>
+    <Fact>
+    Public Sub DcAcInverterFeedsAnAcBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Functions.stateVars("IsReg") = True
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                texts.AddRange(ClickOn(project, board, "ACToDC3PHToolStripMenuItem"))
+                Dim rect = board.Nodes.OfType(Of db)().Single()
+                texts.AddRange(ClickOn(project, rect, "Inverter1PhToolStripMenuItem"))
+                NoErrors(texts)
+                Dim inverter = rect.Nodes.OfType(Of db)().Single()
+                Assert.True(inverter.IsInverter)
+                Assert.True(inverter.DC)
+                Assert.NotNull(inverter.ExtendedTag)
+                Assert.Equal(230.0, inverter.TransformerVoltsPhase)
+                Assert.False(Enabled(project, inverter, "SinglePhElementToolStripMenuItem"))
+                texts.AddRange(ClickOn(project, inverter, "SB1PhNToolStripMenuItem1"))
+                Dim sb = inverter.Nodes.OfType(Of db)().Single()
+                Assert.False(sb.DC)
+                texts.AddRange(ClickOn(project, sb, "SinglePhElementToolStripMenuItem"))
+                Calculate(project, texts)
+                NoErrors(texts)
+                Dim ac = CType(sb.Nodes(0), element)
+                Assert.False(ac.DC)
+                Assert.Equal(230.0, ac.VoltsPhase)
+                Assert.True(ac.Ib > 0)
+                Assert.Equal(Connected(inverter) * 1000 / 48, inverter.Ib, 6)
+            End Sub)
+    End Sub
+
+End Class
