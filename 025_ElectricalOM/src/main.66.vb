@@ -318,7 +318,7 @@ Partial Public Class main
 
             ' Under a switchboard of kind "102" a CPD is used. The rectifier/inverter block below
             ' can turn it off again.
-            If oldNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard AndAlso CType(oldNode, db).isSwitchboard And CType(oldNode, db).kind = "102" Then
+            If oldNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard AndAlso CType(oldNode, db).isSwitchboard AndAlso CType(oldNode, db).kind = "102" Then
                 NewDB.useCPD = True
             End If
             If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then

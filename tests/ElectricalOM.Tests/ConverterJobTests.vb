@@ -86,11 +86,11 @@ Public Class ConverterJobTests
     End Sub
 
     ''' <summary>
-    ''' The single-phase AC/DC rectifier takes the board's first free way, like the other
-    ''' single-phase switchboards, with a DC output.
+    ''' The single-phase AC/DC rectifier on a spare way the user selected: it takes that way, with
+    ''' a DC output for its circuits.
     ''' </summary>
     <Fact>
-    Public Sub SinglePhaseRectifierTakesAFreeWay()
+    Public Sub SinglePhaseRectifierOnASelectedWay()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
@@ -98,13 +98,13 @@ Public Class ConverterJobTests
                 Functions.stateVars("IsReg") = True
                 Dim project = net.Project
                 Dim board = CType(net.SinglePhase.Parent, db)
-                Assert.IsType(Of spare)(board.Nodes(2))
-                texts.AddRange(ClickOn(project, board, "PhACToDC1PhToolStripMenuItem"))
+                Dim way = Assert.IsType(Of spare)(board.Nodes(3))
+                texts.AddRange(ClickOn(project, way, "PhACToDC1PhToolStripMenuItem"))
                 NoErrors(texts)
-                Dim rect = Assert.IsType(Of db)(board.Nodes(2))
+                Dim rect = Assert.IsType(Of db)(board.Nodes(3))
                 Assert.True(rect.IsRectifierACtoDC)
                 Assert.Equal(1, rect.type)
-                Assert.False(rect.DC)
+                Assert.Equal(way.Color, rect.Color)
                 texts.AddRange(ClickOn(project, rect, "SinglePhElementToolStripMenuItem"))
                 NoErrors(texts)
                 Assert.True(CType(rect.Nodes(0), element).DC)
@@ -221,6 +221,40 @@ Public Class ConverterJobTests
                 Assert.Equal(230.0, ac.VoltsPhase)
                 Assert.True(ac.Ib > 0)
                 Assert.Equal(Connected(inverter) * 1000 / 48, inverter.Ib, 6)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The DC/AC inverter straight under a DC source: an inverter board on the source's DC whose
+    ''' switchboard and circuit are AC; the inverter draws its output's load from the source.
+    ''' </summary>
+    <Fact>
+    Public Sub DcAcInverterUnderADcSource()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                AddPlainSymbols(project._schematics_control.ActiveDoc)
+                AddPlainSymbols(Functions._ActiveDoc())
+                Click(project, "SPNToolStripMenuItem1_Click", "DCSourceToolStripMenuItem", texts)
+                Functions.stateVars("IsReg") = True
+                Dim source = CType(project.TreeView1.Nodes(0), supply)
+                texts.AddRange(ClickOn(project, source, "Inverter1PhToolStripMenuItem"))
+                NoErrors(texts)
+                Dim inverter = source.Nodes.OfType(Of db)().Single()
+                Assert.True(inverter.IsInverter)
+                Assert.True(inverter.DC)
+                texts.AddRange(ClickOn(project, inverter, "SB1PhNToolStripMenuItem1"))
+                Dim sb = inverter.Nodes.OfType(Of db)().Single()
+                texts.AddRange(ClickOn(project, sb, "SinglePhElementToolStripMenuItem"))
+                Calculate(project, texts)
+                NoErrors(texts)
+                Assert.False(sb.DC)
+                Assert.False(CType(sb.Nodes(0), element).DC)
+                Assert.True(sb.Ib > 0)
+                Assert.Equal(Connected(sb), Connected(inverter), 6)
+                Assert.Equal(Connected(inverter) * 1000 / inverter.VoltsPhase, inverter.Ib, 6)
             End Sub)
     End Sub
 
