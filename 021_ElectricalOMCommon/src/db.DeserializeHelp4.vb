@@ -14,6 +14,9 @@ Partial Public Class db
                 SerializeEntryDB(infoEnum.Current, info)
             End While
         End If
+        ' The load lists the calculation fills are not saved: empty, to be set up, as a new board's.
+        loads = New Hashtable
+        _loads_need_init = True
     End Sub
 
 End Class

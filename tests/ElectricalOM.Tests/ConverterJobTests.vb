@@ -258,4 +258,51 @@ Public Class ConverterJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A project with a rectifier (a DC circuit and a DC/AC inverter on it) and a solar PV inverter
+    ''' with its string, saved and opened again: the converters come back as they were and the
+    ''' reopened project calculates them to the same currents.
+    ''' </summary>
+    <Fact>
+    Public Sub ConvertersComeBackFromTheSavedProject()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Functions.stateVars("IsReg") = True
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                texts.AddRange(ClickOn(project, board, "ACToDC3PHToolStripMenuItem"))
+                Dim rect = board.Nodes.OfType(Of db)().Single()
+                texts.AddRange(ClickOn(project, rect, "SinglePhElementToolStripMenuItem"))
+                texts.AddRange(ClickOn(project, rect, "Inverter1PhToolStripMenuItem"))
+                texts.AddRange(ClickOn(project, board, "ToolStripMenuItemACDCInverterTP"))
+                Dim pv = board.Nodes.OfType(Of db)().Single(Function(d) d.IsRectifierInverter)
+                texts.AddRange(ClickOn(project, pv, "SinglePhElementToolStripMenuItem"))
+                Calculate(project, texts)
+                NoErrors(texts)
+                Dim converters = Function(b As db) b.Nodes.OfType(Of db)().SelectMany(Function(d) {d}.Concat(d.Nodes.OfType(Of db)())).
+                                     Select(Function(d) String.Join(" ", d.kind_description, d.RectifierType, d._TransformerDC, d._TransformerInverter, d.DC, d.type, Math.Round(d.Ib, 6))).ToList()
+                Dim before = converters(board)
+
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-converters-" & Guid.NewGuid().ToString("N"))).FullName
+                project.FILENAME_PATH = IO.Path.Combine(folder, "Project.eom")
+                texts.AddRange(Answering(Of Form)(Sub() window.save(False, Nothing), Nothing))
+                Dim copy = IO.Path.Combine(folder, "Copy.eom")
+                IO.File.Copy(project.FILENAME_PATH, copy)
+                Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                window.openfromout = 1
+                GetType(Global.ElectricalOM.mainform).GetField("outopenfilename", flags).SetValue(window, copy)
+                texts.AddRange(Answering(Of Form)(Sub() GetType(Global.ElectricalOM.mainform).GetMethod("OpenFile", flags).Invoke(window, {Nothing, EventArgs.Empty}), Nothing))
+                Dim reopened = window.MdiChildren.OfType(Of Global.ElectricalOM.main)().Single(Function(m) m.FILENAME_PATH = copy)
+                Functions.stateVars("IsReg") = True
+                Calculate(reopened, texts)
+                NoErrors(texts)
+                Dim board2 = CType(reopened.TreeView1.Nodes(0).Nodes(0), db)
+                Assert.Equal(before, converters(board2))
+                Assert.Equal("888", CType(board2.Nodes.OfType(Of db)().Single(Function(d) d.IsRectifierInverter).Nodes(0), element).kind)
+            End Sub)
+    End Sub
+
 End Class
