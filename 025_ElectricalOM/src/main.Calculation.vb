@@ -221,6 +221,8 @@ Partial Public Class main
         Warnings("commendation") = New List(Of String)
         Warnings("type") = New List(Of String)
         Warnings("category") = New List(Of EnumWarningCategories)
+        ' The element's critical warnings of this pass, one a line (HasWarnings and the reports read them).
+        element.error_message = ""
         Dim en As Boolean = (lang = "_en")
         Dim board As db = TryCast(element, db)
         Dim parentDb As db = TryCast(CType(element, ElectricalOMCommon.Tree.TreeNode).Parent, db)
@@ -489,6 +491,7 @@ Partial Public Class main
         Warnings("category").add(category)
         If type = criticalErrorTxt Then
             CType(element, ElectricalOMCommon.Tree.TreeNode).HasCriticalWarning = True
+            element.error_message &= vbCrLf & comment
         ElseIf type = ImportantErrorTxt Then
             CType(element, ElectricalOMCommon.Tree.TreeNode).HasImportantWarning = True
         Else

@@ -75,7 +75,6 @@ Public Class TreeNode
         [vElement] = FC
         [Way] = FC
         [checkable] = FC
-        [Circuit_bus] = FC
         [CircuitType] = FC
         [DBType] = FC
         [DeviceA] = FC
@@ -212,6 +211,7 @@ Public Class TreeNode
         [Earth_Fault_Loop_Loads]
         [HiddenFromRaceways]
         [NeutralCPC]
+        [Circuit_bus]
     End Enum
 
     ''' <summary>
