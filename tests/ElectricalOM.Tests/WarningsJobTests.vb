@@ -168,6 +168,34 @@ Public Class WarningsJobTests
             End Sub)
     End Sub
 
+    ''' <summary>The cable schedule dialog's Excel button: a workbook is written with the schedule's rows, the board and both circuits.</summary>
+    <Fact>
+    Public Sub CableScheduleExportsToExcel()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                project.TreeView1.SelectedNode = board
+                Dim folder = Functions.TempDirectory().TrimEnd("\"c, "/"c)
+                Dim before = IO.Directory.GetFiles(folder, "*.xlsx")
+                texts.AddRange(Answering(Of Global.ElectricalOM.CablesScheduleDwg)(
+                    Sub() Invoke(project, "CableSchedulesToolStripMenuItem_Click", Member(project, "CableSchedulesToolStripMenuItem"), EventArgs.Empty),
+                    Sub(f)
+                        Ctl(Of ToolStripButton)(f, "ToolStripButtonExcel").PerformClick()
+                        f.Close()
+                    End Sub))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+                Dim file = Assert.Single(IO.Directory.GetFiles(folder, "*.xlsx").Except(before))
+                Dim sheet = XlsxText(file)
+                For Each el In {board, net.ThreePhase, net.SinglePhase}
+                    Assert.Contains(el.DescriptionForSchedules, sheet)
+                Next
+                Assert.Contains(net.Supply.Text, sheet)
+            End Sub)
+    End Sub
+
     ''' <summary>
     ''' The network of the fixtures with a warning of each kind. The main board takes the library's
     ''' 63 A device; the single-phase circuit the same device (not selective with the board's), a
@@ -211,6 +239,18 @@ Public Class WarningsJobTests
     Private Shared Function Rows(project As Global.ElectricalOM.main) As List(Of String)
         Return Ctl(Of DataGridView)(project, "DataGridViewErrors").Rows.Cast(Of DataGridViewRow)().
             Select(Function(r) CStr(r.Cells(1).Value) & " | " & CStr(r.Cells(2).Value) & " | " & CStr(r.Cells(3).Value)).ToList()
+    End Function
+
+    ''' <summary>The texts of a workbook's sheets and shared strings.</summary>
+    Private Shared Function XlsxText(file As String) As String
+        Using archive = IO.Compression.ZipFile.OpenRead(file)
+            Return String.Join(vbLf, archive.Entries.Where(Function(e) e.FullName.StartsWith("xl/") AndAlso e.FullName.EndsWith(".xml")).
+                Select(Function(e)
+                           Using s = e.Open()
+                               Return String.Join(" ", XDocument.Load(s).Descendants().Where(Function(x) x.Name.LocalName = "t").Select(Function(x) x.Value))
+                           End Using
+                       End Function))
+        End Using
     End Function
 
 End Class
