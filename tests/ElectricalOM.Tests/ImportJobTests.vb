@@ -1,0 +1,105 @@
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>The main window's imports taken through to the project: Fast Test and MobileEOM.</summary>
+Public Class ImportJobTests
+
+    Public Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        PublishDeviceLibrary()
+        WriteCircuitTypes()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action: each new form it shows is given to the first answer not used yet that takes
+    ''' it (returns True); message boxes are closed and their texts returned.
+    ''' </summary>
+    Private Shared Function Answer(action As Action, ParamArray answers As Func(Of Form, Boolean)()) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim left As New List(Of Func(Of Form, Boolean))(answers)
+        Dim seen As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim idle As EventHandler =
+            Sub(s, e)
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToList()
+                    If f.GetType().Name = "MessageBoxForm" Then
+                        texts.Add(f.Text & ": " & CStr(Member(f, "msgbox_text")))
+                        f.Close()
+                    ElseIf f.GetType().Name = "UnhandleExceptionMessage" Then
+                        texts.Add("Unhandled: " & Member(f, "exeption").ToString())
+                        f.Close()
+                    ElseIf Not seen.Contains(f) Then
+                        For Each a In left
+                            If a(f) Then
+                                seen.Add(f)
+                                left.Remove(a)
+                                Exit For
+                            End If
+                        Next
+                    End If
+                Next
+            End Sub
+        AddHandler Application.Idle, idle
+        Try
+            action()
+        Finally
+            RemoveHandler Application.Idle, idle
+        End Try
+        Return texts
+    End Function
+
+    Private Shared Function NewFile(ext As String) As String
+        Return IO.Path.Combine(IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-import-" & Guid.NewGuid().ToString("N"))).FullName, "Export" & ext)
+    End Function
+
+    ' Import, Fast Test, into an empty project: the export's board chosen in the FastTest window and
+    ' its insert button pressed; a supply of the board's phases is made (single-phase, as no circuit
+    ' names a PhaseID), and the board and its circuits come under it in the project tree with their
+    ' names, phases, kinds and points, each drawn on the schematic.
+    <Fact>
+    Public Sub FastTestBoardInsertedIntoTheProject()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                AddPlainSymbols(project._schematics_control.ActiveDoc)
+                AddPlainSymbols(Functions._ActiveDoc())
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim job = <Export>
+                              <Client><ClientID>C1</ClientID><CompanyName>Test Client</CompanyName></Client>
+                              <ClientInstallations><ClientInstallationID>I1</ClientInstallationID><ClientID>C1</ClientID><InstallationName>House</InstallationName></ClientInstallations>
+                              <Boards><BoardID>B1</BoardID><ClientInstallationID>I1</ClientInstallationID><BoardName>DB1</BoardName><IsMain>true</IsMain><Phases>1</Phases></Boards>
+                              <CircuitDetails><CircuitDetailsID>K1</CircuitDetailsID><BoardID>B1</BoardID><CircuitNumber>1</CircuitNumber><CircuitName>Pump</CircuitName><Phases>2</Phases><NoOfPoints>6</NoOfPoints></CircuitDetails>
+                              <CircuitDetails><CircuitDetailsID>K2</CircuitDetailsID><BoardID>B1</BoardID><CircuitNumber>2</CircuitNumber><CircuitName>Fan</CircuitName><Phases>3</Phases></CircuitDetails>
+                          </Export>
+                Dim file = NewFile(".zip")
+                Using zip = IO.Compression.ZipFile.Open(file, IO.Compression.ZipArchiveMode.Create)
+                    Using w As New IO.StreamWriter(zip.CreateEntry("job.xml").Open())
+                        w.Write(job.ToString())
+                    End Using
+                End Using
+
+                texts.AddRange(Answering(Of Form)(Sub() Invoke(window, "FastTestToolStripMenuItem_Click", Member(window, "FastTestToolStripMenuItem"), EventArgs.Empty), Nothing))
+                Dim ft = CType(Member(window, "activeFt"), Form)
+                texts.AddRange(Answer(Sub() Invoke(ft, "Button1_Click_1", Member(ft, "Button1"), EventArgs.Empty), Function(f) ChooseFile(f, file)))
+                Dim tree = CType(Member(ft, "TreeView1"), TreeView)
+                Assert.True(tree.Nodes.Count = 1, String.Join(vbLf, texts))
+                tree.SelectedNode = tree.Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Boards").Nodes(0)
+                texts.AddRange(Answer(Sub() Invoke(ft, "ToolStripButtonInsertDBSchematic_Click", Member(ft, "ToolStripButtonInsertDBSchematic"), EventArgs.Empty)))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("Error") OrElse t.StartsWith("Message")), String.Join(vbLf, texts))
+
+                Dim sup = Assert.IsType(Of supply)(Assert.Single(project.TreeView1.Nodes.Cast(Of TreeNode)()))
+                Dim board = Assert.IsType(Of db)(Assert.Single(sup.Nodes.Cast(Of TreeNode)()))
+                Assert.Equal("DB1", board.PlanPrefix)
+                Assert.Equal(element.cnPh1, board.type)
+                Assert.Equal(element.cnPh1, sup.type)
+                Assert.Equal({"Pump", "Fan"}, board.Nodes.Cast(Of element)().Select(Function(c) c.PlanPrefix).ToArray())
+                Assert.Equal({element.cnPh1, element.cnPh1}, board.Nodes.Cast(Of element)().Select(Function(c) c.type).ToArray())
+                Assert.Equal({"25", "25"}, board.Nodes.Cast(Of element)().Select(Function(c) c.kind).ToArray())
+                Assert.Equal(6, CType(board.Nodes(0), element).num)
+                Assert.All(board.Nodes.Cast(Of element)(), Sub(c) Assert.NotNull(c.Tag))
+            End Sub)
+    End Sub
+
+End Class
