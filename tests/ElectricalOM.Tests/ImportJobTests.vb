@@ -102,4 +102,79 @@ Public Class ImportJobTests
             End Sub)
     End Sub
 
+
+    ' Export, MobileEOM, All of a project, then Import, MobileEOM of that file with a new empty
+    ' project active: the new project is filled from the file with the supply, the board and its
+    ' two circuits, by their names, phases and kinds.
+    <Fact>
+    Public Sub MobileEomExportImportedIntoANewProject()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                ' The calculation takes the registration away when no licence serial is stored (see
+                ' EditingTests): set again as a passed check leaves it, or the new project closes.
+                Functions.stateVars("IsReg") = True
+                ' The import reads each circuit's RCD from the library: the circuits name the 30 mA
+                ' RCCB the tests' library holds (the default RCD is the installer's).
+                For Each c In {net.ThreePhase, net.SinglePhase}
+                    c.RCDId = "ECAD3FECE84C455621CB6AC7"
+                Next
+                Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
+                Dim board = CType(net.ThreePhase.Parent, db)
+                Dim file = NewFile(".MobileEOM")
+                Try
+                    PublishCableList(board.cable, net.ThreePhase.cable, net.SinglePhase.cable)
+                    texts.AddRange(Answer(Sub() Invoke(window, "AllToolStripMenuItem_Click", Member(window, "AllToolStripMenuItem"), EventArgs.Empty),
+                                          AddressOf Finishing, Function(f) Not TypeOf f Is Global.ElectricalOM.main AndAlso Not TypeOf f Is Global.ElectricalOM.mainform AndAlso ChooseFile(f, file)))
+                    Assert.Contains("Message: Successful export of MobileEOM file", texts)
+
+                    texts.AddRange(Answering(Of Form)(Sub() Invoke(window, "ShowNewForm", Member(window, "NewFileToolStripMenuItem"), EventArgs.Empty), Nothing))
+                    Dim project = window.MdiChildren.OfType(Of Global.ElectricalOM.main)().Single(Function(m) m IsNot net.Project)
+                    Assert.Same(project, window.ActiveMain)
+                    AddPlainSymbols(project._schematics_control.ActiveDoc)
+                    texts.AddRange(Answer(Sub() Invoke(window, "MobileEOMToolStripMenuItem_Click", Member(window, "MobileEOMToolStripMenuItem"), EventArgs.Empty), Function(f) ChooseFile(f, file)))
+                    Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("Error") OrElse t.StartsWith("Message: Error")), String.Join(vbLf, texts))
+
+                    Dim sup = Assert.IsType(Of supply)(Assert.Single(project.TreeView1.Nodes.Cast(Of TreeNode)()))
+                    Assert.Equal(net.Supply.Text, sup.Text)
+                    Dim imported = Assert.IsType(Of db)(Assert.Single(sup.Nodes.Cast(Of TreeNode)()))
+                    Assert.Equal(board.PlanPrefix, imported.PlanPrefix)
+                    Assert.Equal(board.type, imported.type)
+                    Assert.Equal(board.Nodes.Count, imported.Nodes.Count)
+                    Dim circuits = imported.Nodes.Cast(Of element)().Where(Function(c) Not TypeOf c Is spare).ToList()
+                    Assert.Equal({net.ThreePhase.PlanPrefix, net.SinglePhase.PlanPrefix}, circuits.Select(Function(c) c.PlanPrefix).ToArray())
+                    Assert.Equal({element.cnPh3, element.cnPh1}, circuits.Select(Function(c) c.type).ToArray())
+                    Assert.Equal({net.ThreePhase.kind, net.SinglePhase.kind}, circuits.Select(Function(c) c.kind).ToArray())
+                Finally
+                    MobileEOMFunctions.dicCableID_CPCTypes = Nothing
+                    MobileEOMFunctions.dicCPCID_Description = Nothing
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The mobile app's cable list, which is not in the sources (README), published for the given
+    ''' cables as MainWindowJobTests does: each with its one CPC type, a separate conductor.
+    ''' </summary>
+    Private Shared Sub PublishCableList(ParamArray cables As Integer())
+        MobileEOMFunctions.dicCableID_CPCTypes = New Dictionary(Of String, List(Of String))
+        For Each c In cables
+            MobileEOMFunctions.dicCableID_CPCTypes(CStr(c)) = New List(Of String) From {CStr(CInt(Functions.CPCType.Separate))}
+        Next
+        MobileEOMFunctions.dicCPCID_Description = New Dictionary(Of String, String) From {{CStr(CInt(Functions.CPCType.Separate)), "Separate conductor"}}
+    End Sub
+
+    ''' <summary>The export wizard taken on with Next to its end and Finish; False for any other form.</summary>
+    Private Shared Function Finishing(f As Form) As Boolean
+        If Not TypeOf f Is Global.ElectricalOM.MobileEOMExportWizard Then Return False
+        Dim buttons = Ctl(Of Control)(f, "WizardControl1").Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().ToList()
+        For i = 1 To 10
+            If f.DialogResult = DialogResult.OK Then Exit For
+            Dim finish = buttons.Single(Function(b) b.Text = "Finish")
+            If finish.Visible Then finish.PerformClick() Else buttons.Single(Function(b) b.Text = "Next >").PerformClick()
+        Next
+        Return True
+    End Function
+
 End Class

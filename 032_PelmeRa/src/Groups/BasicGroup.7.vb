@@ -139,7 +139,8 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
 
     Public Overridable Sub CableSymbolization(Optional redraw As Boolean = True, Optional for_refresh As Boolean = False) Implements Primitives.CircuitOM.CableSymbolization
         _check_undo()
-        Internal._CableSymbolization()
+        ' The source circuit labels its own figure's conductor (the figure has no such member).
+        CObj(_source)._CableSymbolization()
         Update()
     End Sub
 
