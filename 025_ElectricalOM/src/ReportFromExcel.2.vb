@@ -290,7 +290,7 @@ Partial Public Class ReportFromExcel
                 Return "Split boards"
             ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_SW_SCHEDULE Then
                 Return "Switchboards"
-            ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_SW_SCHEDULE Then
+            ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_EQUIPMENT_TAG Then
                 Return "Equipment types"
             ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_LOADDESNITY_DETAILS Then
                 Return "Load densities"
