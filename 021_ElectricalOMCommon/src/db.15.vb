@@ -123,8 +123,10 @@ Partial Public Class db
 
     ''' <summary>
     ''' A split board: its ways hold its sections (boards marked isSplitDB, as an extension board
-    ''' is) and spare ways only; its sections are listed on one split-board schedule. A board with
-    ''' circuits of its own beside a section stays on the board schedule.
+    ''' is), two or three, and spare ways only; its sections are listed on one split-board schedule,
+    ''' whose template holds a block for each of three sections and drops the third when unused.
+    ''' A board with one section or more than three, or with circuits of its own beside a section,
+    ''' stays on the board schedule.
     ''' </summary>
     Public Function IsSplitBoardForEXCEL_Reports() As Boolean
         If isSplitDB Then Return False
@@ -136,7 +138,7 @@ Partial Public Class db
                 Return False
             End If
         Next
-        Return sections > 0
+        Return sections > 1 AndAlso sections < 4
     End Function
 
     ''' <summary>A section of a split board: a board scheduled directly under a split board.</summary>
