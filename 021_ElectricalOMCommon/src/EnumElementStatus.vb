@@ -18,5 +18,8 @@ Public Enum EnumElementStatus
     ''' Element is estimated. Item is not field by field surveyed.
     ''' </summary>
     Estimated
-    EMPTY
+    ''' <summary>
+    ''' No status set, as Undefined: the statuses a user adds take the ids from 4 on.
+    ''' </summary>
+    EMPTY = Undefined
 End Enum

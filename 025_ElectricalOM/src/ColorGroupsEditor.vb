@@ -124,7 +124,7 @@ Public Class ColorGroupsEditor
             If _main._schematics_control.SymbolPropertyShape IsNot Nothing Then
                 _main._schematics_control.SymbolPropertyShape._set_color(gc.GroupColor, False)
             Else
-                If _main._schematics_control._multi_selections.Count = 0 Then
+                If Not _main._schematics_control.HasMultiSelections() Then
                     If _main.TreeView1.SelectedNode IsNot Nothing Then
                         If TypeOf _main.TreeView1.SelectedNode Is element Then
                             With CType(_main.TreeView1.SelectedNode, element)
@@ -177,7 +177,7 @@ Public Class ColorGroupsEditor
                 ' Transparent is used here as "no colour" for shapes and supplies.
                 _main._schematics_control.SymbolPropertyShape._set_color(System.Drawing.Color.Transparent, False)
             Else
-                If _main._schematics_control._multi_selections.Count = 0 Then
+                If Not _main._schematics_control.HasMultiSelections() Then
 
                     If _main.TreeView1.SelectedNode IsNot Nothing Then
                         If TypeOf _main.TreeView1.SelectedNode Is element Then

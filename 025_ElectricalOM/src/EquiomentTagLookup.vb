@@ -61,7 +61,11 @@ Public Class EquiomentTagLookup
             g.FillRectangle(b, New RectangleF(0, 0, Me.DataGridView1.Columns(1).Width, 20))
             b.Dispose()
             t(1) = bmp
-            Me.DataGridView1.Rows.Add(t)
+            ' The row takes its values before it joins the grid: Mono's Rows.Add(values) adds the
+            ' row, and raises the selection change that fills the circuits, before its values are set.
+            Dim row As New DataGridViewRow
+            row.CreateCells(Me.DataGridView1, t(0), t(1))
+            Me.DataGridView1.Rows.Add(row)
         Next
 
         Me.DataGridView1.ResumeLayout()
@@ -103,6 +107,8 @@ Public Class EquiomentTagLookup
     End Sub
 
     Private Sub EquiomentTagLookup_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ' The closed window fills no more circuits: Mono's Dispose rebinds the grid, which selects a row again.
+        RemoveHandler DataGridView1.SelectionChanged, AddressOf DataGridView1_SelectionChanged
         Me._main = Nothing
         Me.Dic = Nothing
         Me.activeList = Nothing
