@@ -343,7 +343,7 @@ Partial Public Class mainform
             Catch ex As Exception
                 Try
                     'MESSAGE has already been displayed from openfile
-                    sender.FILENAME_LOGO = ""
+                    DirectCast(sender, main).FILENAME_LOGO = ""
                     sender.Show()
 
                 Catch ex1 As Exception
