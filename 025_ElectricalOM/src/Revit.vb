@@ -55,19 +55,19 @@ Partial Public Module Revit
         Try
             Dim dll = "RevitLinkOM.dll"
             Dim pp = "RevitLinkOM.addin"
-            ' The trailing backslash lets the subfolder and file names be appended directly, e.g.
+            ' The trailing separator lets the subfolder and file names be appended directly, e.g.
             ' "<install>\Revit8\RevitLinkOM8.dll".
-            Dim CurrentDirectory As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & "\"
+            Dim CurrentDirectory As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & IO.Path.DirectorySeparatorChar
             Dim AddinContent As Xml.Linq.XDocument
             ' A year that is not numeric makes CInt throw, and the outer handler reports it. Years
             ' from 2025 use the RevitLinkOM8 files under Revit8; earlier years use Helpers.
             If CInt(revit_year) >= 2025 Then
                 dll = "RevitLinkOM8.dll"
                 pp = "RevitLinkOM8.addin"
-                CurrentDirectory &= "Revit8\"
+                CurrentDirectory &= "Revit8" & IO.Path.DirectorySeparatorChar
                 AddinContent = Xml.Linq.XDocument.Load(CurrentDirectory + pp)
             Else
-                CurrentDirectory &= "Helpers\"
+                CurrentDirectory &= "Helpers" & IO.Path.DirectorySeparatorChar
                 AddinContent = Xml.Linq.XDocument.Load(CurrentDirectory + pp)
             End If
             ' Only Assembly elements that are direct children of the root's child elements get the
@@ -79,11 +79,11 @@ Partial Public Module Revit
                     End If
                 Next
             Next
-            Dim RevitAddinDir = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\Autodesk\Revit\Addins\" & revit_year & "\"
+            Dim RevitAddinDir = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Autodesk", "Revit", "Addins", revit_year) & IO.Path.DirectorySeparatorChar
             ' From 2027 the manifest goes to the per-user Addins folder instead of the all-users
             ' one.
             If CInt(revit_year) >= 2027 Then
-                RevitAddinDir = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Autodesk\Revit\Addins\" & revit_year & "\"
+                RevitAddinDir = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Autodesk", "Revit", "Addins", revit_year) & IO.Path.DirectorySeparatorChar
             End If
             ' The year folder is never created here. If it is missing, an error is shown. An
             ' existing manifest of the same name is overwritten.

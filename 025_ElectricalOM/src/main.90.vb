@@ -440,6 +440,7 @@ Partial Public Class main
             MessageBox.Show("Please select a circuit first",
                             "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning,
                             MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+            Exit Sub
         End If
         _MainForm.rvt_paste = TreeView1.SelectedNode
     End Sub

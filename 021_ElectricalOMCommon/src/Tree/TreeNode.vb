@@ -105,7 +105,7 @@ Public Class TreeNode
         [db_node] = DB
         [analyzer] = DB
         [DB_] = DB
-        [DBLine] = DB
+        [DBLine] = FC
         [DBTreeNode] = DB
         [section_of_switchboard] = DB
         [TypeDB] = DB
