@@ -46,7 +46,8 @@ Public Class RevitLinkJobTests
 
     ''' <summary>
     ''' Selection, Auto get/set: ticked, its timer polls the sync folder's message file, and a
-    ''' circuit Revit selected there is selected in the tree; unticked, the polling stops.
+    ''' circuit Revit selected there is selected in the tree, while a circuit selected in the tree is
+    ''' written there for Revit; unticked, the polling stops.
     ''' </summary>
     <Fact>
     Public Sub AutoGetSelectsTheCircuitRevitSelected()
@@ -71,6 +72,10 @@ Public Class RevitLinkJobTests
                     End While
                     Assert.Same(board.Nodes(1), project.TreeView1.SelectedNode)
                     Assert.False(IO.File.Exists(IO.Path.Combine(link, "eom_rvt_msg.xml")))
+                    ' The other way: a circuit selected in the tree is passed to Revit.
+                    project.TreeView1.SelectedNode = board.Nodes(0)
+                    Dim sent = XDocument.Load(IO.Path.Combine(link, "eom_rvt_msg.xml")).Root
+                    Assert.Equal({"1021", "e_r"}, {sent.@id, sent.@t})
 
                     item.Checked = False
                     texts.AddRange(CableListJobTests.Confirming(Sub() Invoke(project, "AutoGetToolStripMenuItem_Click", item, EventArgs.Empty)))
