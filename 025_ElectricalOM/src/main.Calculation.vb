@@ -24,7 +24,7 @@ Partial Public Class main
         If DB.AllowDiversity Then k = New Double() {DB.DF_L1, DB.DF_L2, DB.DF_L3}
         ' A three-phase UPS with a single-phase output, and a three-phase rectifier or PV inverter
         ' with its DC circuits and strings, draw their circuits' load from all three input lines.
-        Dim upsToSinglePhase As Boolean = (DB.IsUPS AndAlso DB.isUPS3phTo1ph) OrElse (DB.IsRectifier AndAlso DB.type = 3)
+        Dim thirdFromEachLine As Boolean = (DB.IsUPS AndAlso DB.isUPS3phTo1ph) OrElse (DB.IsRectifier AndAlso DB.type = 3)
 
         For Each child As ElectricalOMCommon.Tree.TreeNode In DB.Nodes
             If TypeOf child Is spare Then Continue For
@@ -67,7 +67,7 @@ Partial Public Class main
             If el Is Nothing OrElse Not el.IsActive OrElse el.IsSpareLocal Then Continue For
             AddFCExportCurrent(DB, el)
             Dim kva As Double = el.getkva()
-            If upsToSinglePhase Then
+            If thirdFromEachLine Then
                 ' A third from each input line (a PV string's as generation).
                 AddUPS3ph1PhLoad(DB, kva / 3, el)
                 Continue For
