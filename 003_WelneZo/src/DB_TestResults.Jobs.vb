@@ -111,6 +111,8 @@ Partial Public Class DB_TestResults
         d.tested_by_date = t.Tested_by_date
         results.DB.AddDBRow(d)
         Dim n As Integer = 0
+        ' The rows' descriptions leave out their on-screen "(Not tested)" prefix while the schedule prints.
+        GlobalData.PrintingUKFormsSchedule = True
         For Each r As DBRow In t.DBRows
             If r Is Nothing OrElse r.HideRow Then Continue For
             Dim row As DBCircuitResultsDataSet.ResultRow = results.Result.NewRow
@@ -154,6 +156,7 @@ Partial Public Class DB_TestResults
             End If
             results.Result.AddResultRow(row)
         Next
+        GlobalData.PrintingUKFormsSchedule = False
 
         Dim report As XtraReport
         If GlobalData.RCD2Values Then
