@@ -47,7 +47,7 @@ Public Class TestResultsPrintTests
                 Dim text = PdfText(file)
                 Dim row = test.DBRows.Single(Function(r) r.element Is net.SinglePhase)
                 Assert.False(String.IsNullOrEmpty(row.Description))
-                Assert.Matches(Text.RegularExpressions.Regex.Escape(row.CircuitNo) & "\s+" & Text.RegularExpressions.Regex.Escape(row.Description), text)
+                Assert.Matches(System.Text.RegularExpressions.Regex.Escape(row.CircuitNo) & "\s+" & System.Text.RegularExpressions.Regex.Escape(row.Description), text)
                 Assert.Equal(project.Reportview1.allowprint, allow)
             End Sub)
     End Sub
