@@ -313,11 +313,9 @@ namespace DevExpress.XtraBars.Navigation
     public class NavigationPane : Control, ISupportInitialize
     {
         NavigationPageBase selected;
-        protected readonly Panel Body = new Panel { Dock = DockStyle.Fill };
         public NavigationPane()
         {
             Pages = new NavigationPageCollection(this);
-            Controls.Add(Body);
         }
         public NavigationPageCollection Pages { get; }
         public event SelectedPageChangedEventHandler SelectedPageChanged;
@@ -329,14 +327,14 @@ namespace DevExpress.XtraBars.Navigation
         protected override void OnControlAdded(ControlEventArgs e)
         {
             base.OnControlAdded(e);
-            if (e.Control is NavigationPageBase p) { Controls.Remove(p); Body.Controls.Add(p); p.Visible = p == selected; }
+            if (e.Control is NavigationPageBase p) p.Visible = p == selected;
         }
         internal virtual void OnPagesChanged(NavigationPageBase page, bool added)
         {
-            if (added) { if (page.Parent != Body) Body.Controls.Add(page); page.Visible = false; if (selected == null) SelectedPage = page; }
+            if (added) { if (page.Parent != this) Controls.Add(page); page.Visible = false; if (selected == null) SelectedPage = page; }
             else
             {
-                Body.Controls.Remove(page);
+                Controls.Remove(page);
                 if (page == selected) { selected = null; SelectedPage = Pages.FirstOrDefault(); }
             }
         }
@@ -364,7 +362,7 @@ namespace DevExpress.XtraBars.Navigation
     public class TabPane : NavigationPane
     {
         readonly ToolStrip header = new ToolStrip { Dock = DockStyle.Top, GripStyle = ToolStripGripStyle.Hidden, RenderMode = ToolStripRenderMode.System };
-        public TabPane() { Controls.Add(header); header.SendToBack(); Body.BringToFront(); }
+        public TabPane() { Controls.Add(header); header.SendToBack(); }
         internal override void OnPagesChanged(NavigationPageBase page, bool added)
         {
             base.OnPagesChanged(page, added);
