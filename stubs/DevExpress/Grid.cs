@@ -139,8 +139,10 @@ namespace DevExpress.XtraGrid.Columns
     public enum FixedStyle { None, Left, Right }
     public class OptionsColumn
     {
-        public bool AllowEdit { get; set; } = true;
-        public bool ReadOnly { get; set; }
+        internal Action Changed;
+        bool allowEdit = true, readOnly;
+        public bool AllowEdit { get => allowEdit; set { allowEdit = value; Changed?.Invoke(); } }
+        public bool ReadOnly { get => readOnly; set { readOnly = value; Changed?.Invoke(); } }
         public bool AllowSort { get; set; } = true;
         public DefaultBoolean AllowSortValue { get; set; }
         public bool AllowMove { get; set; } = true;
@@ -171,7 +173,7 @@ namespace DevExpress.XtraGrid.Columns
         string caption, fieldName = "";
         int visibleIndex = -1, width = 75;
         bool visible;
-        public GridColumn() { }
+        public GridColumn() { OptionsColumn.Changed = () => OwnerView?.ApplyReadOnly(this); }
         internal ColumnView OwnerView;
         public ColumnView View => OwnerView;
         public string Name { get; set; }
@@ -636,6 +638,11 @@ namespace DevExpress.XtraGrid.Views.Base
         protected virtual IEnumerable<GridColumn> OrderedColumns() => Columns.Where(c => c.Visible).OrderBy(c => c.VisibleIndex);
 
         internal GridColumn ColumnOf(int gridColumnIndex) => Grid != null && gridColumnIndex >= 0 && gridColumnIndex < Grid.Columns.Count ? Grid.Columns[gridColumnIndex].Tag as GridColumn : null;
+        internal void ApplyReadOnly(GridColumn c)
+        {
+            int gi = GridIndexOf(c);
+            if (gi >= 0) Grid.Columns[gi].ReadOnly = !c.OptionsColumn.AllowEdit || c.OptionsColumn.ReadOnly || !OptionsBehavior.Editable || OptionsBehavior.ReadOnly;
+        }
         int GridIndexOf(GridColumn c)
         {
             if (Grid == null || c == null) return -1;
