@@ -19,7 +19,7 @@ Public Class FireAlarm_10_Dwelling_TabPage
 
     Protected Overrides Function CreateReport() As DevExpress.XtraReports.UI.XtraReport
         If c IsNot Nothing AndAlso c.RemoteMonitoring Then Return New FireAlarm10_Dwelling_RemoteMonitoring_Report
-        Return New CertificateFieldsReport("FIRE DETECTION AND FIRE ALARM SYSTEM - DWELLINGS", GetType(FireAlarm10_Dwelling), "Color")
+        Return New FireAlarm10_Dwelling_Report
     End Function
 
 End Class
