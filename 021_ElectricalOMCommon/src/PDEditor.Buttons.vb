@@ -18,10 +18,16 @@ Partial Public Class PDEditor
 
     ' Fix first point (let-through tool strip): the let-through curve starts where the device's
     ' time-current curve ends, as DeviceIn.addLtToTC joins them: its point of lowest current
-    ' becomes the current of the curve's shortest time t, with I²t = I² * t. Save stores it.
+    ' becomes the current of the curve's shortest time t, with I²t = I² * t. Save stores it. A
+    ' fuse's first point holds its pre-arcing and total energies instead (CreateLTCurve), so it
+    ' is left alone.
     Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
         If TypeOf _x IsNot DeviceInXBinder Then
             MessageBox.Show("Select a device first!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
+        If CType(_x, DeviceInXBinder).Type = DeviceType.EnumDeviceInType.Fuse Then
+            MessageBox.Show("A fuse's first point holds its pre-arcing and total energies!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
         End If
         DataGridViewLetThrougAmps.EndEdit()

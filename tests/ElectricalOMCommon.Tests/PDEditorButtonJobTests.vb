@@ -159,9 +159,12 @@ Public Class PDEditorButtonJobTests
                 Node(tree, "MCBs")
                 Assert.Equal({"Message: Select a device or a family first!"}, Messages(Sub() FormDriver.Item(editor, "ToolStripButtonMaxZs").PerformClick()))
 
-                ' A device without let-through points has nothing to fix.
+                ' A device without let-through points has nothing to fix; a fuse's one point is no curve.
                 Node(tree, "MCCBs\TM 400\400 A")
                 Assert.Equal({"Message: The device needs its time-current curve and let-through points first!"},
+                             Messages(Sub() FormDriver.Item(editor, "ToolStripButton3").PerformClick()))
+                Node(tree, "Fuses\gG fuse\32 A")
+                Assert.Equal({"Message: A fuse's first point holds its pre-arcing and total energies!"},
                              Messages(Sub() FormDriver.Item(editor, "ToolStripButton3").PerformClick()))
             End Sub)
     End Sub
