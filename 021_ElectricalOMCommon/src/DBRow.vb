@@ -1034,9 +1034,10 @@ Imports System.Drawing
 
             Else
                 ' Turning extra rows off drops them and rebuilds the number from the design,
-                ' which removes the phase suffix.
+                ' which removes the phase suffix (shortened to TP as SetDBRow does).
                 ExtraRows = Nothing
                 CircuitNo = getCircuitNo()
+                If GlobalData.UKFormsUseTP AndAlso CircuitNo.Contains(".L1,L2,L3") Then CircuitNo = CircuitNo.Replace(".L1,L2,L3", ".TP")
             End If
         End If
     End Sub
