@@ -8,6 +8,7 @@ Public Class TestResultsPrintTests
         ProgramData.Prepare()
         ProgramData.PrepareFrames()
         PublishDeviceLibrary()
+        WriteCircuitTypes()
     End Sub
 
     ''' <summary>
@@ -43,7 +44,7 @@ Public Class TestResultsPrintTests
                         allow = f._allowprint
                         f.Close()
                     End Sub))
-                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
                 Dim text = PdfText(file)
                 Dim row = test.DBRows.Single(Function(r) r.element Is net.SinglePhase)
                 Assert.False(String.IsNullOrEmpty(row.Description))
