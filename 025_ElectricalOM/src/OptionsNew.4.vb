@@ -132,9 +132,9 @@ Partial Class OptionsNew
             ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.None
         ElseIf Me.main.HasMiddleEast AndAlso ComboBoxCoreReg.SelectedIndex <= 0 AndAlso CheckBoxUseLocalRequlations.Checked AndAlso ComboBoxLocalRequlations.SelectedIndex >= 0 Then
             If ComboBoxLocalRequlations.SelectedIndex = 0 Then
-                ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.VALVANIX
-            ElseIf ComboBoxLocalRequlations.SelectedIndex = 1 Then
                 ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.ADDC
+            ElseIf ComboBoxLocalRequlations.SelectedIndex = 1 Then
+                ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.VALVANIX
             Else
                 ElectricalOMCommon.GlobalData.LocalReg = ElectricalOMCommon.GlobalData.EnumLocalReg.None
             End If

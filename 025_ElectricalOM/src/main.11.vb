@@ -471,13 +471,13 @@ Partial Public Class main
                     VALVANIX.init(Me)
                     TabVALVANIX.Controls.Add(VALVANIX)
                     VALVANIX.Dock = DockStyle.Fill
-                    ' ADDC hides its own split button; any other regulation hides the VALVANIX one.
+                    ' ADDC hides the VALVANIX split button; any other regulation hides the ADDC one.
                     If Options.LocalReg() = GlobalData.EnumLocalReg.ADDC Then
                         TabVALVANIX.ImageIndex = 11
-                        VALVANIX.ToolStripSplitButtonADDC.Visible = False
+                        VALVANIX.ToolStripSplitButtonVALVANIX.Visible = False
                     Else
                         TabVALVANIX.ImageIndex = 12
-                        VALVANIX.ToolStripSplitButtonVALVANIX.Visible = False
+                        VALVANIX.ToolStripSplitButtonADDC.Visible = False
                     End If
                 End If
 
