@@ -89,6 +89,33 @@ Partial Public Class DB_TestResults
     ''' </summary>
     Public Shared Function getReport(c As CertificateBase, t As DBTest, allowprint As Boolean, blank As Boolean, design As Boolean) As XtraReport
         Dim results As New DBCircuitResultsDataSet
+        Dim d As DBCircuitResultsDataSet.DBRow = AddBoardRow(results, t)
+        ' The rows' descriptions leave out their on-screen "(Not tested)" prefix while the schedule prints.
+        GlobalData.PrintingUKFormsSchedule = True
+        For Each r As DBRow In t.DBRows
+            If r Is Nothing OrElse r.HideRow Then Continue For
+            AddResultRow(results, d, r, blank, design)
+        Next
+        GlobalData.PrintingUKFormsSchedule = False
+
+        Dim report As XtraReport
+        If GlobalData.RCD2Values Then
+            report = New DBCircuitResultsReport_18_2RCD
+            report.Parameters("HasCalc").Value = Not blank
+        ElseIf TypeOf c Is BS7909_G1 Then
+            report = New BS7909_G2_Report
+        Else
+            report = New DBCircuitResultsReport_18
+            report.Parameters("HasCalc").Value = Not blank
+        End If
+        report.DataSource = results
+        report.Parameters("Color").Value = If(c IsNot Nothing, c.Color, Drawing.Color.Blue).ToArgb
+        report.CreateDocument()
+        Return report
+    End Function
+
+    ''' <summary>The board's row of a schedule's data set: the board's details.</summary>
+    Private Shared Function AddBoardRow(results As DBCircuitResultsDataSet, t As DBTest) As DBCircuitResultsDataSet.DBRow
         Dim d As DBCircuitResultsDataSet.DBRow = results.DB.NewDBRow
         d.key = t.CustomID
         d.Description = t.Description
@@ -110,67 +137,50 @@ Partial Public Class DB_TestResults
         d.tested_by_position = t.Tested_by_position
         d.tested_by_date = t.Tested_by_date
         results.DB.AddDBRow(d)
-        Dim n As Integer = 0
-        ' The rows' descriptions leave out their on-screen "(Not tested)" prefix while the schedule prints.
-        GlobalData.PrintingUKFormsSchedule = True
-        For Each r As DBRow In t.DBRows
-            If r Is Nothing OrElse r.HideRow Then Continue For
-            Dim row As DBCircuitResultsDataSet.ResultRow = results.Result.NewRow
-            row.dbkey = d.key
-            row.key = CStr(n) : n += 1
-            If Not blank Then
-                row.No = r.CircuitNo
-                row.Description = r.Description
-                row.TypeWiring = r.TypeOfWiring
-                row.ReferenceMethod = r.ReferenceMethod
-                row.PointsServed = r.NoOfPointsServed
-                row.Live = r.Live
-                row.cpc = r.cpc
-                row.maxTime = r.maxTime
-                row.opd_ = r.OPD_BSEN
-                row.opd_type = r.OPD_Type
-                row.opd_rating = r.OPD_Rating
-                row.opd_ka = r.OPD_Capacity
-                row.maxZs = r.MaxZs
-                row.RCD_BSEN = r.RCD_BSEN
-                row.RCDtype = r.RCD_Type
-                row.RCD_A = r.RCD_A
-                row.RCD_ma = r.RCD_mA
-                If Not design Then
-                    row.ring_r1 = r.RingR1
-                    row.ring_rn = r.RingRN
-                    row.ring_r2 = r.RingR2
-                    row.R1R2 = r.ALL_R1R2
-                    row.R2 = r.ALL_R2
-                    row.TestVolts = r.InsulationVoltage
-                    row.MOhms_LL = r.MOhms_LL
-                    row.MOhms_LE = r.MOhms_LE
-                    row.Polarity = r.Polarity
-                    row.Zs = r.Zs
-                    row.RCD_time_In = r.RCD_t_IDn
-                    row.RCD_time_5In = r.RCD_t_5IDn
-                    row.RCD_test_operation = r.RCD_test
-                    row.AFDD = r.AFDD
-                    row.RemarksCircuit = r.Remarks
-                End If
-            End If
-            results.Result.AddResultRow(row)
-        Next
-        GlobalData.PrintingUKFormsSchedule = False
-
-        Dim report As XtraReport
-        If GlobalData.RCD2Values Then
-            report = New DBCircuitResultsReport_18_2RCD
-            report.Parameters("HasCalc").Value = Not blank
-        ElseIf TypeOf c Is BS7909_G1 Then
-            report = New BS7909_G2_Report
-        Else
-            report = New DBCircuitResultsReport_18
-            report.Parameters("HasCalc").Value = Not blank
-        End If
-        report.DataSource = results
-        report.Parameters("Color").Value = If(c IsNot Nothing, c.Color, Drawing.Color.Blue).ToArgb
-        report.CreateDocument()
-        Return report
+        Return d
     End Function
+
+    ''' <summary>A circuit's row under the board's row: blank leaves out its values, design its test results.</summary>
+    Private Shared Sub AddResultRow(results As DBCircuitResultsDataSet, d As DBCircuitResultsDataSet.DBRow, r As DBRow, blank As Boolean, design As Boolean)
+        Dim row As DBCircuitResultsDataSet.ResultRow = results.Result.NewRow
+        row.dbkey = d.key
+        row.key = CStr(results.Result.Count)
+        If Not blank Then
+            row.No = r.CircuitNo
+            row.Description = r.Description
+            row.TypeWiring = r.TypeOfWiring
+            row.ReferenceMethod = r.ReferenceMethod
+            row.PointsServed = r.NoOfPointsServed
+            row.Live = r.Live
+            row.cpc = r.cpc
+            row.maxTime = r.maxTime
+            row.opd_ = r.OPD_BSEN
+            row.opd_type = r.OPD_Type
+            row.opd_rating = r.OPD_Rating
+            row.opd_ka = r.OPD_Capacity
+            row.maxZs = r.MaxZs
+            row.RCD_BSEN = r.RCD_BSEN
+            row.RCDtype = r.RCD_Type
+            row.RCD_A = r.RCD_A
+            row.RCD_ma = r.RCD_mA
+            If Not design Then
+                row.ring_r1 = r.RingR1
+                row.ring_rn = r.RingRN
+                row.ring_r2 = r.RingR2
+                row.R1R2 = r.ALL_R1R2
+                row.R2 = r.ALL_R2
+                row.TestVolts = r.InsulationVoltage
+                row.MOhms_LL = r.MOhms_LL
+                row.MOhms_LE = r.MOhms_LE
+                row.Polarity = r.Polarity
+                row.Zs = r.Zs
+                row.RCD_time_In = r.RCD_t_IDn
+                row.RCD_time_5In = r.RCD_t_5IDn
+                row.RCD_test_operation = r.RCD_test
+                row.AFDD = r.AFDD
+                row.RemarksCircuit = r.Remarks
+            End If
+        End If
+        results.Result.AddResultRow(row)
+    End Sub
 End Class

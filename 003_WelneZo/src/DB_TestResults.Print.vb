@@ -59,38 +59,11 @@ Partial Public Class DB_TestResults
             If t.Exclude Then Continue For
             Dim rows As List(Of DBRow) = t.DBRows.Where(Function(r) r IsNot Nothing AndAlso Not r.HideRow AndAlso Val(r.RCD_mA) > 0).ToList
             If rows.Count = 0 Then Continue For
-            Dim d As DBCircuitResultsDataSet.DBRow = results.DB.NewDBRow
-            d.key = t.CustomID
-            d.Description = t.Description
-            d.Location = t.Location
-            d.SupplyFrom = t.SupplyFrom
-            d.OCPD_BSEN = t.OCPD_BSEN
-            d.OCPD_Rating = t.OCPD_Rating
-            d.RCD_BSEN = t.RCD_BSEN
-            d.RCD_mA = t.RCD_mA
-            d.RCD_Poles = t.RCD_Poles
+            Dim d As DBCircuitResultsDataSet.DBRow = AddBoardRow(results, t)
             d.Voltage = t.Nominal_Voltage
             d.phase = t.NoOfPhases
-            d.DetailsOfCircuitWhenTesting = t.Details_Circuits_Vulnerable
-            results.DB.AddDBRow(d)
             For Each r As DBRow In rows
-                Dim row As DBCircuitResultsDataSet.ResultRow = results.Result.NewRow
-                row.dbkey = d.key
-                row.key = CStr(results.Result.Count)
-                row.No = r.CircuitNo
-                row.Description = r.Description
-                row.TypeWiring = r.TypeOfWiring
-                row.Live = r.Live
-                row.cpc = r.cpc
-                row.maxTime = r.maxTime
-                row.opd_ = r.OPD_BSEN
-                row.opd_type = r.OPD_Type
-                row.opd_rating = r.OPD_Rating
-                row.RCD_ma = r.RCD_mA
-                row.RCD_time_In = r.RCD_t_IDn
-                row.RCD_time_5In = r.RCD_t_5IDn
-                row.RCD_test_operation = r.RCD_test
-                results.Result.AddResultRow(row)
+                AddResultRow(results, d, r, False, False)
             Next
         Next
         GlobalData.PrintingUKFormsSchedule = False
