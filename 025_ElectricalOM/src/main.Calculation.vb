@@ -163,6 +163,7 @@ Partial Public Class main
         ' A DC board carries the whole load on one conductor.
         DB.Ib = If(DB.DC, DB.IB_L1 + DB.IB_L2 + DB.IB_L3, Math.Max(DB.IB_L1, Math.Max(DB.IB_L2, DB.IB_L3)))
         DB.IbNoHarmonics = DB.Ib
+        _set_board_harmonics(DB)
 
         DB.___ZePart2Completed = True
     End Sub
@@ -391,6 +392,7 @@ Partial Public Class main
             AddDuplicateCableIDWarning(element, Warnings)
         End If
 
+        _set_board_values(element)
         Return Warnings
     End Function
 
