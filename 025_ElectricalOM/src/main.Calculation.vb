@@ -391,6 +391,7 @@ Partial Public Class main
             AddDuplicateCableIDWarning(element, Warnings)
         End If
 
+        _calc_fire_conditions(element)
         Return Warnings
     End Function
 
