@@ -323,6 +323,8 @@ Partial Public Class main
             board.LimitedFaults_IscMaxWithUPSContr = _limited_fault(board, board.maxIscWithUPSContribution, limiting, False)
             board.LimitedFaults_IscMax1phWithUPSContr = _limited_fault(board, board.maxIscWithUPSContribution1Ph, limiting, False)
         End If
+        ' Cables in fire: before the checks, so the Zs check takes the loop in fire under the option.
+        _calc_fire_conditions(element)
 
         If Not element.ExcludeFromChecks AndAlso element.IsActive Then
             If element.maxVoldDrop > 0 AndAlso Math.Abs(element.VD_TOTAL_Calcs) > element.maxVoldDrop Then
