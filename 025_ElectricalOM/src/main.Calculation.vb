@@ -391,6 +391,7 @@ Partial Public Class main
             AddDuplicateCableIDWarning(element, Warnings)
         End If
 
+        _calc_motor_and_source(element, Warnings)
         Return Warnings
     End Function
 
