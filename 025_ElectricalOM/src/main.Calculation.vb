@@ -395,6 +395,7 @@ Partial Public Class main
         End If
 
         _set_board_values(element)
+        _calc_motor_and_source(element, Warnings)
         Return Warnings
     End Function
 
