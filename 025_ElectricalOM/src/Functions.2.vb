@@ -160,7 +160,7 @@ Partial Module Functions
 
 
         If Not element.ParentForSchedules Is Nothing Then
-            If element.ParentForSchedules.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.DB Then
+            If element.ParentForSchedules.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.Supply Then
                 PE = element.ParentForSchedules
                 Dim index = element.Index
             Else
@@ -173,10 +173,9 @@ Partial Module Functions
         End If
         ' Walks up from the element's schedule parent one board at a time. The first board that
         ' supplies residual-current protection ends the walk, and the earlier branches take
-        ' priority over the later ones. A System_DbBoard node or the root also ends the walk.
+        ' priority over the later ones. The supply or the root also ends the walk.
         While tmp
-            ' Every node reached here other than the System_DbBoard stop is converted to db, so it
-            ' must be a db.
+            ' Every node reached here is below the supply, so it must be a db.
             Dim db As db = PE
             ' An isolated transformer, or a UPS with transformer details, stops the search, so
             ' protection above it is never taken.
@@ -293,7 +292,7 @@ Partial Module Functions
                 ' element's direct parent supplied it.
                 direction = "B"
                 If PE.Parent IsNot Nothing Then
-                    If PE.Parent.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.DB Then
+                    If PE.Parent.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.Supply Then
                         Dim index = PE.Index
                         PE = PE.Parent
                     Else

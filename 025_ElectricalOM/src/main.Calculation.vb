@@ -292,6 +292,7 @@ Partial Public Class main
         Dim zsX As Double = element.Xe_earth + (element.X1 + element.EffectiveX2(Options.CheckBoxSWACPCEffect.Checked)) * lf
         element.ZsOnEarthFault = Math.Sqrt(zsR * zsR + (zsX * element._FreqXMultiplier) ^ 2)
 
+        _set_rcd_values(element) ' first: the limit below reads its maForUKForms
         ' Maximum Zs, in the order the test schedules take it: a TT or non-backup RCD limit,
         ' else the device's curve at the disconnection time.
         Dim maxZs As Double = 0
