@@ -397,6 +397,7 @@ Partial Public Class main
 
         _set_board_values(element)
         _calc_motor_and_source(element, Warnings)
+        _set_phase_fault_values(element)
         Return Warnings
     End Function
 
