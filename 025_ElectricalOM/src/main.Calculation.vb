@@ -393,6 +393,7 @@ Partial Public Class main
         End If
 
         _set_board_values(element)
+        _set_earth_fault_values(element)
         Return Warnings
     End Function
 
