@@ -147,8 +147,6 @@ Public Class EarthFaultValuesJobTests
                 Dim circuit = net.SinglePhase
                 circuit.RCDId = "ECAD3FECE84C455621CB6AC7"
                 circuit.use_rcd = True
-                ' IΔn in amperes, as the RCD values of the calculation leave it for this circuit.
-                circuit.IaForTT = 0.03
                 texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
                 Dim labels As DataRow = Nothing
                 Dim row = ReportRow(net, circuit, labels)
