@@ -164,6 +164,7 @@ Partial Public Class main
         DB.Ib = If(DB.DC, DB.IB_L1 + DB.IB_L2 + DB.IB_L3, Math.Max(DB.IB_L1, Math.Max(DB.IB_L2, DB.IB_L3)))
         DB.IbNoHarmonics = DB.Ib
         _set_board_harmonics(DB)
+        _set_neutral_current(DB)
 
         DB.___ZePart2Completed = True
     End Sub
@@ -393,6 +394,7 @@ Partial Public Class main
         End If
 
         _set_board_values(element)
+        _set_report_values(element)
         Return Warnings
     End Function
 
