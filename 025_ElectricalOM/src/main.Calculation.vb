@@ -391,6 +391,7 @@ Partial Public Class main
             AddDuplicateCableIDWarning(element, Warnings)
         End If
 
+        CheckBreakingCapacity(element, Warnings)
         Return Warnings
     End Function
 
