@@ -24,6 +24,10 @@ Public Class ModuleJobTests
                 Dim net = BuildNetwork(texts)
                 Dim project = net.Project
                 Dim board = CType(net.ThreePhase.Parent, db)
+                ' The board's device backed up to 16 kA (Icr) for the supply's 12 kA: a study with a
+                ' critical warning is offered no certificate of suitability.
+                board.reinforced_KA = 16
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
                 project.ProjectData.EACCertificatesData.ConsultandFullname = "A. Engineer"
                 ' The insulation resistance the boards' test tab takes.
                 For Each b In project.MultiThreadDbs

@@ -221,6 +221,10 @@ Public Class WarningsJobTests
         board.cable_code = "FG7R/S/Cu"
         board._MethodCode = "A1_16"
         board.s1 = 50
+        ' Its device backed up to 16 kA (Icr) for the supply's 12 kA, and its feeder 60 m long, so the
+        ' fault at its end stays within its own Ics and its ways' 10 kA devices.
+        board.reinforced_KA = 16
+        board.length = 60
         circuit.cable_code = "FG7R/S/Cu"
         circuit._MethodCode = "A1_16"
         circuit.s1 = 1.5
