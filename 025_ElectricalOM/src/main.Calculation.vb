@@ -401,6 +401,7 @@ Partial Public Class main
         _set_phase_fault_values(element)
         _set_earth_fault_values(element)
         _set_report_values(element)
+        CheckBreakingCapacity(element, Warnings)
         Return Warnings
     End Function
 
