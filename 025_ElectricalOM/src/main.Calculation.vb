@@ -399,6 +399,7 @@ Partial Public Class main
         _calc_motor_and_source(element, Warnings)
         _set_phase_fault_values(element)
         _set_earth_fault_values(element)
+        _set_library_values(element)
         Return Warnings
     End Function
 

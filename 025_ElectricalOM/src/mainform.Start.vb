@@ -23,6 +23,9 @@ Partial Public Class mainform
         ' The published device index: each device is found by its id through its family's file.
         InitVariables.ProdectiveDeviceSelector = New ElectricalOMCommon.pdselector2
         InitVariables.ProdectiveDeviceSelector.Init()
+        ' The busbar trunking library and the cascading (back-up) tables of the data folder, read once a process.
+        If GlobalData.Busbars_Manufactures.Count = 0 Then GlobalData.InitBusbars()
+        If GlobalData.Cascadings.Count = 0 Then Cascading.Init()
         Text = "ElectricalOM " & My.Application.Info.Version.ToString()
         update_filemenu()
         _add_boq_export_menu(Me, EventArgs.Empty)
