@@ -87,6 +87,27 @@ Public Class LibraryDataJobTests
         el.ResetTimeAmperesCurve()
     End Sub
 
+    ''' <summary>A BTS inserted under a supply, with a section from its tree menu's "Add new BTS section" (BTS functions).</summary>
+    Private Shared Function InsertSection(texts As List(Of String), ByRef project As Global.ElectricalOM.main) As db
+        Dim p As Global.ElectricalOM.main = Nothing
+        Dim supply As supply = Nothing
+        texts.AddRange(Answering(Of Form)(Sub() p = Registered.OpenProject(), Nothing))
+        texts.AddRange(Answering(Of Form)(Sub() supply = Registered.InsertSupply(p), Nothing))
+        p.TreeView1.SelectedNode = supply
+        Click(p, "SB3PhNToolStripMenuItem_Click", "BTS3phToolStripMenuItem", texts)
+        Dim bts = supply.Nodes.OfType(Of db)().Single(Function(b) b.BusBarTrunkingSystem)
+        p.TreeView1.SelectedNode = bts
+        Dim at = bts.Bounds
+        texts.AddRange(Answering(Of Form)(
+            Sub()
+                Invoke(p, "TreeView1_RIGHTCLICK", p.TreeView1, New MouseEventArgs(MouseButtons.Right, 1, at.X + 2, at.Y + 2, 0))
+                Dim functions = Ctl(Of ContextMenuStrip)(p, "ContextMenuStrip1").Items.OfType(Of ToolStripMenuItem)().Single(Function(x) x.Text = "BTS functions")
+                functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(x) x.Text = "Add new BTS section").PerformClick()
+            End Sub, Nothing))
+        project = p
+        Return bts.Nodes.OfType(Of db)().Single()
+    End Function
+
     ''' <summary>
     ''' The cascading tables read at the start: a 16 A circuit under a board fed by a 63 A MCB with
     ''' a 40 A incomer of the same family has its breaking capacity reinforced to 25 kA, and the
@@ -128,21 +149,7 @@ Public Class LibraryDataJobTests
             Sub()
                 Dim texts As New List(Of String)
                 Dim project As Global.ElectricalOM.main = Nothing
-                Dim supply As supply = Nothing
-                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
-                texts.AddRange(Answering(Of Form)(Sub() supply = Registered.InsertSupply(project), Nothing))
-                project.TreeView1.SelectedNode = supply
-                Click(project, "SB3PhNToolStripMenuItem_Click", "BTS3phToolStripMenuItem", texts)
-                Dim bts = supply.Nodes.OfType(Of db)().Single(Function(b) b.BusBarTrunkingSystem)
-                project.TreeView1.SelectedNode = bts
-                Dim at = bts.Bounds
-                texts.AddRange(Answering(Of Form)(
-                    Sub()
-                        Invoke(project, "TreeView1_RIGHTCLICK", project.TreeView1, New MouseEventArgs(MouseButtons.Right, 1, at.X + 2, at.Y + 2, 0))
-                        Dim functions = Ctl(Of ContextMenuStrip)(project, "ContextMenuStrip1").Items.OfType(Of ToolStripMenuItem)().Single(Function(x) x.Text = "BTS functions")
-                        functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(x) x.Text = "Add new BTS section").PerformClick()
-                    End Sub, Nothing))
-                Dim section = bts.Nodes.OfType(Of db)().Single()
+                Dim section = InsertSection(texts, project)
                 ' The busbar a section was given (its busbar selection), as a project holds it.
                 section.BusbarId = "BB630"
                 texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
