@@ -402,6 +402,7 @@ Partial Public Class main
         _set_earth_fault_values(element)
         _set_report_values(element)
         CheckBreakingCapacity(element, Warnings)
+        _set_library_values(element)
         Return Warnings
     End Function
 
