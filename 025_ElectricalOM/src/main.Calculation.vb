@@ -399,6 +399,8 @@ Partial Public Class main
         _calc_motor_and_source(element, Warnings)
         _set_phase_fault_values(element)
         _set_earth_fault_values(element)
+        _set_motor_curve(element)
+        _set_vd_errors(element)
         Return Warnings
     End Function
 

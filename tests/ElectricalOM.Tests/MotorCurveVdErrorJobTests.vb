@@ -1,0 +1,190 @@
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>
+''' Two values of the recalculation: a motor's (or a marked load's) starting curve, which the
+''' selectivity study draws and the report's selectivity list takes, and each line's voltage drop
+''' over the circuit's limit, which the circuit details' voltage drop grid marks red.
+''' </summary>
+Public Class MotorCurveVdErrorJobTests
+    Implements IDisposable
+
+    Private ReadOnly _fixtureTypes As String
+
+    Public Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        PublishDeviceLibrary()
+        WriteCircuitTypes()
+        _fixtureTypes = WriteMotorType()
+    End Sub
+
+    ''' <summary>The fixture's circuit types back for the other classes' tests.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        IO.File.WriteAllText(GlobalData.FileFinalCircuitTypes, _fixtureTypes)
+        GlobalData.ReloadFinalCircuitTypes()
+    End Sub
+
+    ''' <summary>
+    ''' The installer's circuit types hold a three-phase motor (kind "0"); the tests add it beside
+    ''' the fixture's types, which it returns. Values made up.
+    ''' </summary>
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Shared Function WriteMotorType() As String
+        Dim fixture = IO.File.ReadAllText(GlobalData.FileFinalCircuitTypes)
+        Dim file = XElement.Load(GlobalData.FileFinalCircuitTypes)
+        Dim motor As New Data.FinalCircuits.FinalCircuitType(3) With {.ID = "0", .DescriptionEn = "Motor 3Ph", .Watt = 3000, .PF = 0.85,
+            .DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Motors}
+        file.Add(motor.XElement)
+        file.Save(GlobalData.FileFinalCircuitTypes)
+        GlobalData.ReloadFinalCircuitTypes()
+        Return fixture
+    End Function
+
+    Private Shared Sub Recalculate(net As Network, texts As List(Of String))
+        texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+    End Sub
+
+    Private Shared Function Failed(texts As List(Of String)) As Boolean
+        Return texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC"))
+    End Function
+
+    ''' <summary>The selectivity study tab, opened with the circuit chosen in the tree: its viewer's starting curve.</summary>
+    Private Shared Function StudyStartingCurve(net As Network, circuit As element, texts As List(Of String)) As TimeAmparesCurve
+        Dim project = net.Project
+        texts.AddRange(Answering(Of Form)(Sub() Ctl(Of TabControl)(project, "TabControl2").SelectedTab = Ctl(Of TabPage)(project, "TabPageDiscriminationStudy"), Nothing))
+        texts.AddRange(Answering(Of Form)(Sub() project.TreeView1.SelectedNode = circuit.Parent, Nothing))
+        texts.AddRange(Answering(Of Form)(Sub() project.TreeView1.SelectedNode = circuit, Nothing))
+        Return project.DiscriminationStudyControl1.PdViewer1.CurveViewer1.MotorCurve
+    End Function
+
+    ''' <summary>
+    ''' A motor starting at 6 × its design current for 3.9 s: after the recalculation the selectivity
+    ''' study shows its starting curve, the motor's asymmetric peak (1.6) at 0.01 s, the starting
+    ''' current to the start's end, then the design current.
+    ''' </summary>
+    <Fact>
+    Public Sub MotorStartingCurveIsShownInTheSelectivityStudy()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim doc = net.Project._schematics_control.ActiveDoc
+                If doc.Blocks.FindName("Motor") Is Nothing Then
+                    Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, "Motor")
+                    b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
+                    doc.Blocks.AddItem(b)
+                    b.Update()
+                End If
+                Dim motor = net.ThreePhase
+                motor.kind = "0"
+                motor.MotorStartingCurrentM = 6
+                Recalculate(net, texts)
+                Dim curve = StudyStartingCurve(net, motor, texts)
+                Assert.False(Failed(texts), String.Join(vbLf, texts))
+                Assert.True(motor.TypeElement.IsMotor)
+
+                Assert.NotNull(curve)
+                Assert.Same(motor.MotorTimeAmperesCurve, curve)
+                Dim ib = motor.Ib
+                Assert.True(ib > 0)
+                Assert.Equal({6 * ib * 1.6, 6 * ib, 6 * ib, 0.7 * 6 * ib, ib, ib}, curve.MaxCurve.Select(Function(p) p.x).ToArray(), New Comparer())
+                Assert.Equal({0.01, 0.1, 0.7 * 3.9, 0.85 * 3.9, 3.9, 10000}, curve.MaxCurve.Select(Function(p) p.y).ToArray(), New Comparer())
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A load other than a motor has a starting curve only when marked for its starting current
+    ''' (LEDSC): then, without a device of its own, the study shows its square starting curve and the
+    ''' report's circuit selection lists it for the selectivity report; unmarked, neither.
+    ''' </summary>
+    <Fact>
+    Public Sub LoadsStartingCurveFollowsItsStartingCurrentMark()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim load = net.ThreePhase
+                load.MotorStartingCurrentM = 5
+                load.MotorStartingCurentDuration = 2
+                load.useCPD = False
+                load.use_rcd = False
+                Assert.False(load.TypeElement.IsMotor)
+
+                Recalculate(net, texts)
+                Assert.Null(StudyStartingCurve(net, load, texts))
+                Assert.Null(load.MotorTimeAmperesCurve)
+                Assert.DoesNotContain(load.Name, SelectivityList(net, texts))
+
+                load.LEDSC = True
+                Recalculate(net, texts)
+                Dim curve = StudyStartingCurve(net, load, texts)
+                Assert.False(Failed(texts), String.Join(vbLf, texts))
+                Assert.NotNull(curve)
+                Assert.Same(load.MotorTimeAmperesCurve, curve)
+                Dim ib = load.Ib
+                Assert.Equal({5 * ib, 5 * ib, ib, ib}, curve.MaxCurve.Select(Function(p) p.x).ToArray(), New Comparer())
+                Assert.Equal({0.01, 2, 2, 10000}, curve.MaxCurve.Select(Function(p) p.y).ToArray(), New Comparer())
+                Assert.Contains(load.Name, SelectivityList(net, texts))
+            End Sub)
+    End Sub
+
+    ''' <summary>The report's circuit selection from the reports tab: the circuits its selectivity tab lists.</summary>
+    Private Shared Function SelectivityList(net As Network, texts As List(Of String)) As List(Of String)
+        Dim project = net.Project
+        Dim names As New List(Of String)
+        texts.AddRange(Answering(Of Global.ElectricalOM.DB_SelectionForReport)(
+            Sub() Invoke(project.Reportview1, "ToolStripButton2_Click", Member(project.Reportview1, "ToolStripButton2"), EventArgs.Empty),
+            Sub(f)
+                Dim grid = Ctl(Of DataGridView)(f, "DataGridViewSelectivity")
+                names.AddRange(grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) Ctl(Of Dictionary(Of String, element))(f, "CircuitsDic")(CStr(r.Cells(0).Value)).Name))
+                f.DialogResult = DialogResult.Cancel
+            End Sub))
+        Return names
+    End Function
+
+    ''' <summary>
+    ''' The circuit details' voltage drop grid after the recalculation: the single-phase circuit on
+    ''' 150 m of 1.5 mm² cable, above its limit, has its circuit text and total drop in red; the
+    ''' three-phase circuit under its limit has neither.
+    ''' </summary>
+    <Fact>
+    Public Sub CircuitOverItsVoltageDropLimitIsRedInTheDetailsGrid()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim over = net.SinglePhase
+                over.cable_code = "FG7R/S/Cu"
+                over._MethodCode = "A1_16"
+                over.s1 = 1.5
+                over.length = 150
+                Recalculate(net, texts)
+                Assert.True(over.maxVoldDrop > 0)
+                Assert.True(over.VD_TOTAL_Calcs > over.maxVoldDrop, over.VD_TOTAL_Calcs & " / " & over.maxVoldDrop)
+                Assert.True(net.ThreePhase.VD_TOTAL_Calcs > 0 AndAlso net.ThreePhase.VD_TOTAL_Calcs < net.ThreePhase.maxVoldDrop, net.ThreePhase.VD_TOTAL_Calcs & " / " & net.ThreePhase.maxVoldDrop)
+
+                project.TreeView1.SelectedNode = over.Parent
+                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of TabControl)(project, "TabControl2").SelectedTab = Ctl(Of TabPage)(project, "TabPageCircuitsDetails"), Nothing))
+                Assert.False(Failed(texts), String.Join(vbLf, texts))
+                Dim editor = project.CircuitsDetailsEditor
+                Dim row = Function(phase As String, el As element) Ctl(Of DataGridView)(Member(editor, phase), "DataGridViewVD").Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value) = el.Name)
+                Dim red = Function(r As DataGridViewRow) {r.Cells(1).Style.ForeColor = Color.Red, r.Cells(4).Style.ForeColor = Color.Red}
+                Assert.Equal({True, True}, red(row("_spn", over)))
+                Assert.Equal({False, False}, red(row("_tpn", net.ThreePhase)))
+            End Sub)
+    End Sub
+
+    ''' <summary>Equal to 6 places.</summary>
+    Private Class Comparer
+        Implements IEqualityComparer(Of Double)
+        Public Overloads Function Equals(a As Double, b As Double) As Boolean Implements IEqualityComparer(Of Double).Equals
+            Return Math.Abs(a - b) < 0.000001
+        End Function
+        Public Overloads Function GetHashCode(d As Double) As Integer Implements IEqualityComparer(Of Double).GetHashCode
+            Return 0
+        End Function
+    End Class
+
+End Class
