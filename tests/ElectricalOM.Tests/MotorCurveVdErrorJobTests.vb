@@ -96,7 +96,8 @@ Public Class MotorCurveVdErrorJobTests
     ''' <summary>
     ''' A load other than a motor has a starting curve only when marked for its starting current
     ''' (LEDSC): then, without a device of its own, the study shows its square starting curve and the
-    ''' report's circuit selection lists it for the selectivity report; unmarked, neither.
+    ''' report's circuit selection lists it for the selectivity report; unmarked, or without load,
+    ''' neither.
     ''' </summary>
     <Fact>
     Public Sub LoadsStartingCurveFollowsItsStartingCurrentMark()
@@ -126,6 +127,12 @@ Public Class MotorCurveVdErrorJobTests
                 Assert.Equal({5 * ib, 5 * ib, ib, ib}, curve.MaxCurve.Select(Function(p) p.x).ToArray(), New Comparer())
                 Assert.Equal({0.01, 2, 2, 10000}, curve.MaxCurve.Select(Function(p) p.y).ToArray(), New Comparer())
                 Assert.Contains(load.Name, SelectivityList(net, texts))
+
+                ' No load, no current to draw on the study's log scale: no curve.
+                load.watt = 0
+                Recalculate(net, texts)
+                Assert.Null(StudyStartingCurve(net, load, texts))
+                Assert.False(Failed(texts), String.Join(vbLf, texts))
             End Sub)
     End Sub
 
@@ -173,6 +180,65 @@ Public Class MotorCurveVdErrorJobTests
                 Dim red = Function(r As DataGridViewRow) {r.Cells(1).Style.ForeColor = Color.Red, r.Cells(4).Style.ForeColor = Color.Red}
                 Assert.Equal({True, True}, red(row("_spn", over)))
                 Assert.Equal({False, False}, red(row("_tpn", net.ThreePhase)))
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Only the lines a circuit carries are held against its limit, and a phase-phase circuit's
+    ''' pair by its drop: on a board whose feeder drops more on the line of a heavy single-phase
+    ''' circuit, a light circuit on another line, and then across the heavy line and another, with
+    ''' the board's limit between its own drop and its drop on the heavy line, is not marked; the
+    ''' heavy circuit over the same limit is.
+    ''' </summary>
+    <Fact>
+    Public Sub OnlyTheLinesACircuitCarriesAreHeldAgainstItsLimit()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                project.TreeView1.SelectedNode = board
+                Click(project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
+                Dim heavy = net.SinglePhase, light = CType(board.Nodes(2), element)
+                Assert.NotEqual(heavy.Color, light.Color)
+                net.ThreePhase.IsActive = False
+                heavy.watt = 6000
+                light.watt = 100
+                For Each el In {CType(board, element), heavy, light}
+                    el.cable_code = "FG7R/S/Cu"
+                    el._MethodCode = "A1_16"
+                    el.s1 = 6
+                    el.length = If(el Is board, 60, 5)
+                Next
+                Dim h = If(heavy.Color = Color.Sienna, 0, If(heavy.Color = Color.Black, 1, 2))
+                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of TabControl)(project, "TabControl2").SelectedTab = Ctl(Of TabPage)(project, "TabPageCircuitsDetails"), Nothing))
+
+                ' The board's own voltage drop limit for its circuits, between the light circuit's
+                ' drop and its drop on the heavy line; the circuits details grid shown again.
+                Dim redWithLimitBetween =
+                    Function(el As element) As Boolean
+                        Recalculate(net, texts)
+                        Dim onHeavyLine = {light.vd_L1_per, light.vd_L2_per, light.vd_L3_per}(h)
+                        Assert.True(onHeavyLine > light.VD_TOTAL_Calcs, onHeavyLine & " / " & light.VD_TOTAL_Calcs)
+                        board.DefineVD = True
+                        board.VoltDropPercentageUserDefined = (onHeavyLine + light.VD_TOTAL_Calcs) / 2
+                        Recalculate(net, texts)
+                        Assert.Equal(board.VoltDropPercentageUserDefined, light.maxVoldDrop)
+                        project.TreeView1.SelectedNode = net.Supply
+                        texts.AddRange(Answering(Of Form)(Sub() project.TreeView1.SelectedNode = board, Nothing))
+                        Assert.False(Failed(texts), String.Join(vbLf, texts))
+                        Dim rows = Ctl(Of DataGridView)(Member(project.CircuitsDetailsEditor, "_spn"), "DataGridViewVD").Rows.Cast(Of DataGridViewRow)()
+                        Return rows.Single(Function(r) CStr(r.Cells(0).Value) = el.Name).Cells(4).Style.ForeColor = Color.Red
+                    End Function
+
+                Assert.False(redWithLimitBetween(light))
+                Assert.True(redWithLimitBetween(heavy))
+                ' Across the heavy line and the next.
+                light._PhPh = If(h = 2, 2, 1)
+                Assert.True(light.IsPhPh)
+                Assert.False(redWithLimitBetween(light))
+                Assert.True(redWithLimitBetween(heavy))
             End Sub)
     End Sub
 
