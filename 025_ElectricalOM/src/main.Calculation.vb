@@ -403,6 +403,8 @@ Partial Public Class main
         _set_report_values(element)
         CheckBreakingCapacity(element, Warnings)
         _set_library_values(element)
+        _set_motor_curve(element)
+        _set_vd_errors(element)
         Return Warnings
     End Function
 
