@@ -402,6 +402,7 @@ Partial Public Class main
         _set_earth_fault_values(element)
         _set_report_values(element)
         CheckBreakingCapacity(element, Warnings)
+        _check_energy_selectivity(element, Warnings)
         Return Warnings
     End Function
 
