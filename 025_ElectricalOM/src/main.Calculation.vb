@@ -405,6 +405,7 @@ Partial Public Class main
         _set_library_values(element)
         _set_motor_curve(element)
         _set_vd_errors(element)
+        _check_energy_selectivity(element, Warnings)
         Return Warnings
     End Function
 
