@@ -67,13 +67,4 @@ Partial Public Class main
         End If
     End Sub
 
-    ''' <summary>The cable's voltage drop in % for a current at a power factor, by calcElement's formula.</summary>
-    Private Shared Function _cable_vd_per(element As element, ib As Double, cosf As Double) As Double
-        If Not element.VoltsPhase > 0 OrElse element.HideConductor Then Return 0
-        cosf = Math.Min(1, Math.Max(0, cosf))
-        Dim loopFactor As Double = If(element.type = 1, 2, 1)
-        Dim lf As Double = element.LengthFactor
-        Return 100 * loopFactor * ib * (element.R1 * lf * cosf * element.Ct + element.X1 * lf * Math.Sqrt(1 - cosf * cosf)) / element.VoltsPhase
-    End Function
-
 End Class

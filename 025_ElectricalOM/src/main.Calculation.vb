@@ -243,10 +243,8 @@ Partial Public Class main
         ' The conductor's impedance for the size it has now.
         If board Is Nothing Then _set_conductor_from_cable(element)
 
-        ' Voltage drop of the cable, per line, as the maximum-length figure reads it back:
-        ' Ib × (R1·cosφ·Ct + X1·sinφ) over the length factor, twice for a single-phase loop.
+        ' Voltage drop of the cable, per line (_cable_vd_per), over the length factor set here.
         Dim lf As Double = If(board Is Nothing, SetLengthFactor(element), element.LengthFactor)
-        Dim loopFactor As Double = If(element.type = 1, 2, 1)
         Dim shares() As Double = If(board Is Nothing, _line_shares(element), New Double() {1, 1, 1})
         ' With the calculations menu's "voltage drop by the overload level of the device" a
         ' distribution circuit carries its device's effective rating on each line, as its report rows show.
@@ -266,10 +264,7 @@ Partial Public Class main
                 ib = If(shares(n) > 0, element.Ib, 0)
                 cosf = element.pf
             End If
-            cosf = Math.Min(1, Math.Max(0, cosf))
-            If element.VoltsPhase > 0 AndAlso Not element.HideConductor Then
-                circuitVD(n) = 100 * loopFactor * ib * (element.R1 * lf * cosf * element.Ct + element.X1 * lf * Math.Sqrt(1 - cosf * cosf)) / element.VoltsPhase
-            End If
+            circuitVD(n) = _cable_vd_per(element, ib, cosf)
             If parentDb IsNot Nothing Then
                 supplyVD(n) = If(n = 0, parentDb.vd_L1_per, If(n = 1, parentDb.vd_L2_per, parentDb.vd_L3_per))
             End If
@@ -407,6 +402,18 @@ Partial Public Class main
         _set_vd_errors(element)
         _check_energy_selectivity(element, Warnings)
         Return Warnings
+    End Function
+
+    ''' <summary>
+    ''' The cable's voltage drop in % for a current at a power factor, as the maximum-length figure
+    ''' reads it back: Ib × (R1·cosφ·Ct + X1·sinφ) over the length factor, twice for a single-phase loop.
+    ''' </summary>
+    Private Shared Function _cable_vd_per(element As element, ib As Double, cosf As Double) As Double
+        If Not element.VoltsPhase > 0 OrElse element.HideConductor Then Return 0
+        cosf = Math.Min(1, Math.Max(0, cosf))
+        Dim loopFactor As Double = If(element.type = 1, 2, 1)
+        Dim lf As Double = element.LengthFactor
+        Return 100 * loopFactor * ib * (element.R1 * lf * cosf * element.Ct + element.X1 * lf * Math.Sqrt(1 - cosf * cosf)) / element.VoltsPhase
     End Function
 
     ''' <summary>
