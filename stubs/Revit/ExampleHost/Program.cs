@@ -144,7 +144,7 @@ namespace ExampleHost
 
         static string Describe(Element e) => (e.Category?.Name ?? e.GetType().Name) + " " + (e is FamilyInstance ? e.ToString() : e.Name) + " (" + e.Id + ")";
 
-        /// <summary>Each element (by id) with its description, and each of its parameters (id, tab, name) with its value.</summary>
+        /// <summary>Each element (by id) with its description, and each of its parameters (by element id and name) with its value.</summary>
         static Dictionary<string, string> Snapshot(Document doc)
         {
             var s = new Dictionary<string, string>();
