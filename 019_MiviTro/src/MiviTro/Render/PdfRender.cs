@@ -13,7 +13,8 @@ namespace RenderFormats
 
     /// <summary>
     /// A render that writes PDF pages: lines, polylines and filled areas become PDF paths, text
-    /// is drawn as its glyph outlines and images are embedded as JPEG. One pixel of the render is
+    /// is drawn as its glyph outlines over the same text written invisible (so it can be searched
+    /// and copied) and images are embedded as JPEG. One pixel of the render is
     /// one PDF point (1/72 inch).
     /// </summary>
     public class PdfRender : vdRender
@@ -165,6 +166,24 @@ namespace RenderFormats
             }
             if (any) mContent.Append("f*\n");
         }
+        protected override bool CanDrawGlyphs { get { return CanWrite; } }
+        public override void DrawString(object sender, grTextStyle style, grTextStyleExtra extra, string str, Box textBox)
+        {
+            if (CanWrite && style != null && !string.IsNullOrEmpty(str) && (RenderingFilter & RenderingFilterFlag.Texts) == 0)
+            {
+                // Helvetica, invisible (3 Tr), one em of the style tall, on the baseline of the outlines.
+                grTextStyle gs = style.GlobalStyle(extra);
+                double em = gs.EmHeight, y = -gs.Ascent - gs.TopLeftOffsetY;
+                gPoint o = ToPage(new gPoint(0, y, 0)), xa = ToPage(new gPoint(em, y, 0)), ya = ToPage(new gPoint(0, y + em, 0));
+                double size = Math.Max(1e-3, Math.Sqrt((ya.x - o.x) * (ya.x - o.x) + (ya.y - o.y) * (ya.y - o.y)));
+                mContent.Append("BT 3 Tr /F1 ").Append(F(size)).Append(" Tf ").Append(F((xa.x - o.x) / size)).Append(' ').Append(F((o.y - xa.y) / size)).Append(' ')
+                    .Append(F((ya.x - o.x) / size)).Append(' ').Append(F((o.y - ya.y) / size)).Append(' ').Append(F(o.x)).Append(' ').Append(F(mPageHeight - o.y)).Append(" Tm (");
+                foreach (char c in gs.StringToCharArray(str, false))
+                    mContent.Append(c == '(' || c == ')' || c == '\\' ? "\\" + c : c >= ' ' && c < 127 ? c.ToString() : c < 256 ? "\\" + Convert.ToString(c, 8).PadLeft(3, '0') : "?");
+                mContent.Append(") Tj ET\n");
+            }
+            base.DrawString(sender, style, extra, str, textBox);
+        }
         public override void PixelLineDraw(gPoint p1, gPoint p2)
         {
             if (!CanWrite) return;
@@ -252,7 +271,8 @@ namespace RenderFormats
             int firstPage = 3;
             int firstImage = firstPage + pageCount * 2;
             int infoObj = firstImage + mImages.Count;
-            int total = infoObj;
+            int fontObj = infoObj + 1;
+            int total = fontObj;
             Action<int> begin = n => { while (offsets.Count < n) offsets.Add(0); offsets[n - 1] = ms.Position; w(n + " 0 obj\n"); };
             begin(1);
             w("<< /Type /Catalog /Pages 2 0 R >>\nendobj\n");
@@ -266,7 +286,7 @@ namespace RenderFormats
                 begin(pageObj);
                 StringBuilder xo = new StringBuilder();
                 foreach (int im in mPageImages[i]) xo.Append("/Im").Append(im).Append(' ').Append(firstImage + im).Append(" 0 R ");
-                w("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 " + F(mPageSizes[i].Width) + " " + F(mPageSizes[i].Height) + "] /Contents " + (pageObj + 1) + " 0 R /Resources << /XObject << " + xo + ">> >> >>\nendobj\n");
+                w("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 " + F(mPageSizes[i].Width) + " " + F(mPageSizes[i].Height) + "] /Contents " + (pageObj + 1) + " 0 R /Resources << /Font << /F1 " + fontObj + " 0 R >> /XObject << " + xo + ">> >> >>\nendobj\n");
                 begin(pageObj + 1);
                 w("<< /Length " + mPages[i].Length + " >>\nstream\n");
                 ms.Write(mPages[i], 0, mPages[i].Length);
@@ -282,6 +302,8 @@ namespace RenderFormats
             }
             begin(infoObj);
             w("<< /Producer (MiviTro PdfRender)" + (mPdfA ? " /Title (PDF/A)" : "") + " >>\nendobj\n");
+            begin(fontObj);
+            w("<< /Type /Font /Subtype /Type1 /BaseFont /Helvetica /Encoding /WinAnsiEncoding >>\nendobj\n");
             long xref = ms.Position;
             w("xref\n0 " + (total + 1) + "\n0000000000 65535 f \n");
             for (int i = 0; i < total; i++) w(offsets[i].ToString("0000000000") + " 00000 n \n");

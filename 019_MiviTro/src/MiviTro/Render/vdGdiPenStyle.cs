@@ -155,7 +155,8 @@ namespace MiviTro.Render
         public Color color { get { return mColor; } set { mColor = value; } }
         /// <summary>0 transparent .. 255 opaque.</summary>
         public byte AlphaBlending { get { return mAlphaBlending; } set { mAlphaBlending = value; } }
-        public LineType LineType { get { return mLineType; } set { mLineType = value; } }
+        /// <summary>The line type the pen draws with; none (as hatch pattern lines set) is the solid default.</summary>
+        public LineType LineType { get { return mLineType; } set { mLineType = value ?? LineType.SolidDefault; } }
         public double LineTypeScale { get { return mLineTypeScale; } set { mLineTypeScale = value; } }
         public PenWidthType PenWidthTypeProp { get { return mPenWidthType; } }
         /// <summary>The width as set: drawing units or line weight.</summary>
@@ -216,11 +217,16 @@ namespace MiviTro.Render
             if (ps <= 0.0) return 0f;
             return (float)(mWidth * render.CurrentMatrixScale() / ps);
         }
-        /// <summary>The colour painted for this pen on the render.</summary>
+        /// <summary>
+        /// The colour painted for this pen on the render; colour 7 (the foreground of the render's palette)
+        /// takes the colour that shows on a background of the render's own, the paper of a print or export.
+        /// </summary>
         public Color GetFinalColor(vdRender render)
         {
             if (render == null) return FromArgb(mAlphaBlending, mColor);
-            return render.GetFinalColor(mColor, mAlphaBlending);
+            vdGdiPenStyles palette = render.Palette;
+            bool foreground = palette != null && palette.Count > 6 && !vdRender.IsColorEmpty(render.BkColor) && palette[6].color.ToArgb() == mColor.ToArgb();
+            return render.GetFinalColor(foreground ? render.GetVisibleColor(mColor) : mColor, mAlphaBlending);
         }
         #endregion
 

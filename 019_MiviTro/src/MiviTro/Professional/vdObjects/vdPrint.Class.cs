@@ -501,12 +501,13 @@ namespace MiviTro.Professional.vdObjects
             vdDocument doc = mLayout.Document;
             render.MatchProperties(mLayout.Render);
             render.GlobalProperties = doc.GlobalRenderProperties;
-            render.Palette = mLayout.Render.Palette;
+            render.Palette = doc.Palette.AsSystemPalette();
             render.PrinterObject = this;
             render.Display = vdRender.DisplayMode.PRINT_MAX;
             render.RenderMode = vdRender.Mode.Wire2d;
             if (!mUseDefaultPrinterBkColor && !vdRender.IsColorEmpty(mLayout.Render.BkColor)) render.BkColor = mLayout.Render.BkColor;
             else render.BkColor = Color.White;
+            render.Palette.Background = render.BkColor;
             render.ColorPalette = mOutInBlackWhite ? vdRender.ColorDisplay.BlackAndWhite : mColorPalette;
             render.UpperLeft = pixelArea.Location;
             render.Width = Math.Max(1, pixelArea.Width);

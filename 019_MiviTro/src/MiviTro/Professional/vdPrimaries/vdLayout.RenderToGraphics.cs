@@ -20,6 +20,7 @@ namespace MiviTro.Professional.vdPrimaries
             render.MatchProperties(this.Render);
             render.GlobalProperties = Document.GlobalRenderProperties;
             render.Palette = this.Render.Palette;
+            render.BkColor = vdRender.IsColorEmpty(BkColorEx) ? Document.Palette.Background : BkColorEx;
             render.Display = vdRender.DisplayMode.PRINT_MAX;
             render.UpperLeft = new Point(0, 0);
             render.Width = width;
