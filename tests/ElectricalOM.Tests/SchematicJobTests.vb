@@ -309,7 +309,7 @@ Public Class SchematicJobTests
             End Sub)
     End Sub
 
-    ''' <summary>Print page: the shown page is written to a PDF and previewed.</summary>
+    ''' <summary>Print page: the shown page is written to a PDF with its labels and previewed.</summary>
     <Fact>
     Public Sub PrintPagePreviewsThePage()
         Ui.Run(
@@ -326,6 +326,12 @@ Public Class SchematicJobTests
                 NoErrors(texts)
                 Assert.NotNull(file)
                 Assert.StartsWith("%PDF", IO.File.ReadAllText(file).Substring(0, 4))
+                ' The page's labels are in it as text: the supply's and the devices'.
+                Using p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    Dim text = p.StandardOutput.ReadToEnd()
+                    Assert.Contains("TN-C-S 400/230V 50Hz", text)
+                    Assert.Contains("MCB C 3P", text)
+                End Using
             End Sub)
     End Sub
 

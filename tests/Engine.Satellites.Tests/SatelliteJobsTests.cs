@@ -1,8 +1,11 @@
 using System;
+using System.Diagnostics;
+using System.Drawing;
 using System.IO;
 using System.Linq;
 using MiviTro.Geometry;
 using MiviTro.Professional.Components;
+using MiviTro.Professional.Constants;
 using MiviTro.Professional.vdCollections;
 using MiviTro.Professional.vdFigures;
 using MiviTro.Professional.vdObjects;
@@ -119,18 +122,117 @@ namespace Engine.Satellites.Tests
             Assert.NotNull(Find<vdLine>(back));
         }
 
-        [Theory]
-        [InlineData(".svg", "<svg")]
-        [InlineData(".hpg", "PD")]
-        public void ExportHoldsTheFigures(string extension, string marker)
+        // A line on a blue layer, a polyline, circle, arc, text, block insert, ANSI31 hatch and an aligned dimension of 30.
+        static vdDocument DrawingWithHatchAndDimension(out vdPolyline hatch, out vdDimension dimension)
         {
             vdDocument doc = NewDocument();
-            doc.Model.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(100, 50, 0)));
+            vdLayer blue = new vdLayer(doc, "BLUE");
+            blue.PenColor = new vdColor(Color.Blue);
+            doc.Layers.AddItem(blue);
+            vdLine line = new vdLine(doc, new gPoint(0, 0, 0), new gPoint(30, 0, 0));
+            line.Layer = blue;
+            doc.Model.Entities.AddItem(line);
+            doc.Model.Entities.AddItem(new vdPolyline(doc, new gPoints(new gPoint[] { new gPoint(2, -8, 0), new gPoint(6, -8, 0), new gPoint(6, -5, 0) })));
+            doc.Model.Entities.AddItem(new vdCircle(doc, new gPoint(40, 0, 0), 3));
+            doc.Model.Entities.AddItem(new vdArc(doc, new gPoint(5, 0, 0), 2, Math.PI / 6, Math.PI / 2));
+            doc.Model.Entities.AddItem(new vdText(doc, "PANEL-0", new gPoint(1, 3, 0), 1.5));
+            vdBlock block = new vdBlock(doc, "MARK");
+            block.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(1, 1, 0)));
+            doc.Blocks.AddItem(block);
+            doc.Model.Entities.AddItem(new vdInsert(doc, block, new gPoint(26, 2, 0), Math.PI / 2, 1, 1, 1));
+            hatch = new vdPolyline(doc, new gPoints(new gPoint[] { new gPoint(12, -8, 0), new gPoint(18, -8, 0), new gPoint(18, -2, 0), new gPoint(12, -2, 0) }));
+            hatch.Flag = VdConstPlineFlag.PlFlagCLOSE;
+            hatch.HatchProperties = new vdHatchProperties(VdConstFill.VdFillModePattern);
+            hatch.HatchProperties.HatchPattern = doc.HatchPatterns.FindName("ANSI31");
+            hatch.HatchProperties.HatchScale = 0.3;
+            doc.Model.Entities.AddItem(hatch);
+            dimension = new vdDimension(doc);
+            dimension.dimType = VdConstDimType.dim_Aligned;
+            dimension.DefPoint1 = new gPoint(0, -12, 0);
+            dimension.DefPoint2 = new gPoint(30, -12, 0);
+            dimension.LinePosition = new gPoint(15, -15, 0);
+            doc.Model.Entities.AddItem(dimension);
             doc.ZoomExtents();
+            return doc;
+        }
+
+        [Theory]
+        [InlineData(".svg", "<polyline")]
+        [InlineData(".hpg", "PD")]
+        public void ExportHoldsTheFigures(string extension, string stroke)
+        {
+            vdPolyline hatch;
+            vdDimension dimension;
+            vdDocument doc = DrawingWithHatchAndDimension(out hatch, out dimension);
             string file = Path.Combine(mFolder, "export" + extension);
-            Assert.True(doc.SaveAs(file));
-            string text = File.ReadAllText(file);
-            Assert.Contains(marker, text);
+            Func<string> export = () => { Assert.True(doc.SaveAs(file)); return File.ReadAllText(file); };
+            Func<string, int> strokes = text => text.Split(new[] { stroke }, StringSplitOptions.None).Length - 1;
+            string full = export();
+            // The SVG writes the dimension's text as text, and colour 7 on its white paper in black.
+            if (extension == ".svg") Assert.Contains(">30.0000<", full);
+            if (extension == ".svg") Assert.DoesNotContain("rgb(255,255,255)", full);
+            hatch.HatchProperties.FillMode = VdConstFill.VdFillModeNone;
+            string noHatch = export();
+            dimension.Deleted = true;
+            string noDimension = export();
+            Assert.True(strokes(full) >= strokes(noHatch) + 10, "the hatch's pattern lines");
+            Assert.True(strokes(noHatch) >= strokes(noDimension) + 3, "the dimension's lines and arrows");
+        }
+
+        [Fact]
+        public void PrintedPdfHoldsTheTexts()
+        {
+            vdPolyline hatch;
+            vdDimension dimension;
+            vdDocument doc = DrawingWithHatchAndDimension(out hatch, out dimension);
+            string file = Path.Combine(mFolder, "print.pdf");
+            doc.Model.Printer.PrinterName = file;
+            doc.Model.Printer.PrintExtents();
+            doc.Model.Printer.PrintScaleToFit();
+            Assert.True(doc.Model.Printer.PrintOut());
+            using (Process p = Process.Start(new ProcessStartInfo("pdftotext", "\"" + file + "\" -") { UseShellExecute = false, RedirectStandardOutput = true }))
+            {
+                string text = p.StandardOutput.ReadToEnd();
+                Assert.Contains("PANEL-0", text);
+                Assert.Contains("30", text);
+            }
+        }
+
+        // A layer of colour 1 with a line by layer, and a line of colour 7, as an R12 file writes them.
+        const string ColoursDxf =
+            "0\nSECTION\n2\nTABLES\n0\nTABLE\n2\nLAYER\n70\n1\n0\nLAYER\n2\nRED\n70\n0\n62\n1\n6\nCONTINUOUS\n0\nENDTAB\n0\nENDSEC\n" +
+            "0\nSECTION\n2\nENTITIES\n0\nLINE\n8\nRED\n10\n0\n20\n0\n30\n0\n11\n10\n21\n0\n31\n0\n" +
+            "0\nLINE\n8\nRED\n62\n7\n10\n0\n20\n5\n30\n0\n11\n10\n21\n5\n31\n0\n0\nENDSEC\n0\nEOF\n";
+
+        [Fact]
+        public void DxfColourNumbersComeInAsTheColourIndexTable()
+        {
+            string file = Path.Combine(mFolder, "colours.dxf");
+            File.WriteAllText(file, ColoursDxf);
+            // On the drawing's background (black by default) colour 7 draws white, on a white one black.
+            foreach (Color background in new[] { Color.Empty, Color.White })
+            {
+                vdDocument doc = NewDocument();
+                Assert.True(doc.Open(file));
+                Assert.Equal(Color.FromArgb(255, 0, 0).ToArgb(), doc.Layers.FindName("RED").PenColor.SystemColor.ToArgb());
+                if (!background.IsEmpty) doc.Palette.Background = background;
+                Color foreground = background.IsEmpty ? Color.White : Color.Black;
+                using (Bitmap bmp = new Bitmap(120, 80))
+                {
+                    using (Graphics g = Graphics.FromImage(bmp))
+                        doc.Model.RenderToGraphics(g, new Box(new gPoint(-1, -1, 0), new gPoint(11, 6, 0)), bmp.Width, bmp.Height);
+                    int red = 0, fore = 0;
+                    for (int x = 0; x < bmp.Width; x++)
+                        for (int y = 0; y < bmp.Height; y++)
+                        {
+                            int c = bmp.GetPixel(x, y).ToArgb();
+                            if (c == Color.FromArgb(255, 0, 0).ToArgb()) red++;
+                            if (c == foreground.ToArgb()) fore++;
+                        }
+                    Assert.True(red > 50, "red pixels: " + red);
+                    Assert.True(fore > 50 && fore < 1000, "colour 7 pixels: " + fore);
+                }
+            }
         }
 
         // An enhanced metafile as MS-EMF lays it out, 200 x 100 device units: the header, MOVETOEX and
