@@ -3,22 +3,6 @@
 ' nothing, so getTableOfCable finds no entry for these codes, as its own comment allows.
 Partial Module load_data_tables
 
-    Friend Function load_tables4D1(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tables4D2(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tables4D4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tables4D5(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
     Friend Function load_tables4E1(ByVal TABLES As Hashtable)
         Return Nothing
     End Function
@@ -44,22 +28,6 @@ Partial Module load_data_tables
     End Function
 
     Friend Function load_tables4L4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4D1(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4D2(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4D4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4D5(ByVal TABLES As Hashtable)
         Return Nothing
     End Function
 
@@ -96,10 +64,6 @@ Partial Module load_data_tables
     End Function
 
     Friend Function load_17_tables4L4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tablesET4D5(ByVal TABLES As Hashtable)
         Return Nothing
     End Function
 
