@@ -30,10 +30,9 @@ Public MustInherit Class CircuitEditorBase
     Public Categories As New List(Of Integer)
     Public MethodCodes As New List(Of String)
 
-    ''' <summary>True once the cable row was changed here (by the user or by an upsizing step);
+    ''' <summary>True once the cable row was changed here (by the user or by TestCables);
     ''' only then does Apply write the cable, so a cable outside the listed filter stays.</summary>
     Private cableChanged As Boolean
-    Private cableFound As Boolean
     Private loadedParallel As Decimal
 
     Private _this As ElectricalOMCommon.element
@@ -77,6 +76,9 @@ Public MustInherit Class CircuitEditorBase
     Public WithEvents NumericUpDown1 As New NumericUpDown With {.Maximum = 100000}
     Public WithEvents NumericUpDown4 As New NumericUpDown With {.DecimalPlaces = 2, .Maximum = 10, .Value = 1}
     Public WithEvents NumericUpDown5 As New NumericUpDown With {.DecimalPlaces = 2, .Maximum = 10, .Value = 1}
+    ''' <summary>The line and cpc conductor sizes, mm² (CPCSizes).</summary>
+    Public WithEvents ComboBox4 As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
+    Public WithEvents ComboBox8 As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
     ''' <summary>The conduit sizes (FinalCircuitEditor.ComboBox16, DBCircuitEditor.ComboBox11).</summary>
     Protected WithEvents ConduitSizes As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
     Public GroupBoxEAC As New GroupBox With {.Text = "EAC", .Visible = False}
@@ -138,6 +140,8 @@ Public MustInherit Class CircuitEditorBase
         AddRow(TabPage1, "", GroupBoxEAC)
         AddRow(TabPage1, "", GroupBoxMobileEOM)
         AddRow(TabPage3, "", CableDetailsSelectionControl1)
+        AddRow(TabPage3, "Line conductor (mm²)", ComboBox4)
+        AddRow(TabPage3, "CPC (mm²)", ComboBox8)
         AddRow(TabPage3, "Method category", ComboBoxMethodCategory)
         AddRow(TabPage3, "Method", ComboBox2)
         AddRow(TabPage3, "Installation", InstallationSettingsCombo)
@@ -158,6 +162,10 @@ Public MustInherit Class CircuitEditorBase
         AddRow(TabPage3, "Grouped circuits", ComboBox6)
         For i As Integer = 0 To 2
             ComboboxCableScheme.Items.Add(CStr(i))
+        Next
+        For Each csa As Double In CPCSizes
+            ComboBox4.Items.Add(csa)
+            ComboBox8.Items.Add(csa)
         Next
         ' The conduit/trunking lists are the method selector's own (InstallationMethodSelector).
         Using sel As New InstallationMethodSelector
@@ -241,12 +249,16 @@ Public MustInherit Class CircuitEditorBase
             SetIndex(ComboBox6, this.Cg_index)
             SetIndex(ComboBoxDepth, CInt(this.Cc1_index))
             SetIndex(ComboBoxCs, CInt(this.Cc2_index))
+            ' The line and cpc conductor sizes, as the minimum sizes update (MinCableSizes) sets them.
+            ComboBox4.SelectedIndex = ComboBox4.Items.IndexOf(this.s1)
+            ComboBox8.SelectedIndex = ComboBox8.Items.IndexOf(this.s2)
             Ib = this.Ib
             Iz = this.Iz
+            it = this.it
             Inn = this._Inn
             CableDetailsSelectionControl1.init(Phase, this.DC)
             cableChanged = False
-            cableFound = SelectCable(this.cable_code)
+            SelectCable(this.cable_code)
             isSave = ""
             Button1.Enabled = False
         Finally
@@ -352,6 +364,8 @@ Public MustInherit Class CircuitEditorBase
             If ComboBox6.SelectedIndex >= 0 Then this.Cg_index = ComboBox6.SelectedIndex
             If ComboBoxDepth.SelectedIndex >= 0 Then this.Cc1_index = ComboBoxDepth.SelectedIndex
             If ComboBoxCs.SelectedIndex >= 0 Then this.Cc2_index = ComboBoxCs.SelectedIndex
+            If ComboBox4.SelectedItem IsNot Nothing Then this.s1 = CDbl(ComboBox4.SelectedItem)
+            If ComboBox8.SelectedItem IsNot Nothing Then this.s2 = CDbl(ComboBox8.SelectedItem)
             ApplyOwn()
             isSave = ""
             Button1.Enabled = False
@@ -361,6 +375,7 @@ Public MustInherit Class CircuitEditorBase
             End If
             Ib = this.Ib
             Iz = this.Iz
+            it = this.it
         Finally
             UnderSave = False
         End Try
@@ -385,7 +400,7 @@ Public MustInherit Class CircuitEditorBase
         End Try
     End Function
 
-    Private Sub AnyChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged, TextBoxPrefix.TextChanged, TextBoxCableID.TextChanged, TextBox4.TextChanged, TextBoxCc.TextChanged, CheckBoxIsActive.CheckedChanged, CheckBoxIsRun70.CheckedChanged, UseRcdBtn.CheckedChanged, CheckBox12.CheckedChanged, ComboboxCableScheme.SelectedIndexChanged, NumericUpDown1.ValueChanged, ComboBox7.SelectedIndexChanged, ComboBoxCi.SelectedIndexChanged, ComboBox6.SelectedIndexChanged, ComboBoxDepth.SelectedIndexChanged, ComboBoxCs.SelectedIndexChanged, ComboBox2.SelectedIndexChanged, InstallationSettingsCombo.SelectedIndexChanged, ComboBox17.SelectedIndexChanged, ComboBox18.SelectedIndexChanged, ComboBox19.SelectedIndexChanged, ConduitSizes.SelectedIndexChanged
+    Private Sub AnyChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged, TextBoxPrefix.TextChanged, TextBoxCableID.TextChanged, TextBox4.TextChanged, TextBoxCc.TextChanged, CheckBoxIsActive.CheckedChanged, CheckBoxIsRun70.CheckedChanged, UseRcdBtn.CheckedChanged, CheckBox12.CheckedChanged, ComboboxCableScheme.SelectedIndexChanged, NumericUpDown1.ValueChanged, ComboBox7.SelectedIndexChanged, ComboBoxCi.SelectedIndexChanged, ComboBox6.SelectedIndexChanged, ComboBoxDepth.SelectedIndexChanged, ComboBoxCs.SelectedIndexChanged, ComboBox4.SelectedIndexChanged, ComboBox8.SelectedIndexChanged, ComboBox2.SelectedIndexChanged, InstallationSettingsCombo.SelectedIndexChanged, ComboBox17.SelectedIndexChanged, ComboBox18.SelectedIndexChanged, ComboBox19.SelectedIndexChanged, ConduitSizes.SelectedIndexChanged
         MarkChanged()
     End Sub
 
@@ -447,11 +462,18 @@ Public MustInherit Class CircuitEditorBase
         If new_main IsNot Nothing Then new_main.updatecalcs(False)
         Ib = this.Ib
         Iz = this.Iz
+        it = this.it
     End Sub
+
+    ''' <summary>True when the cable carries less than the calculation requires of it: its
+    ''' tabulated it (the allowable it_allowable under NEC) below the required Iz.</summary>
+    Protected Function CapacityFails() As Boolean
+        Return this.Iz > If(ElectricalOMCommon.GlobalData.CoreRegulation = ElectricalOMCommon.GlobalData.EnumCoreRegulation.NEC_USA, this.it_allowable, this.it)
+    End Function
 
     ''' <summary>Runs the calculation of the loaded element with every cable in the list, then
     ''' puts the cable it had back. Cables whose calculation fails are listed; with showWarnings
-    ''' also those too small for the design current.</summary>
+    ''' also those that carry less than the required Iz.</summary>
     Public Sub TestCables(showWarnings As Boolean)
         If this Is Nothing OrElse ComboBox3.Items.Count = 0 Then Exit Sub
         Dim start = ComboBox3.SelectedIndex
@@ -462,7 +484,7 @@ Public MustInherit Class CircuitEditorBase
             cableChanged = True
             Try
                 ApplyAndCalc()
-                If showWarnings AndAlso this.Iz < Math.Abs(this.Ib) Then report.AppendLine(ComboBox3.Items(row).ToString() & ": Iz " & Math.Round(this.Iz, 2) & " A < Ib " & Math.Round(Math.Abs(this.Ib), 2) & " A")
+                If showWarnings AndAlso CapacityFails() Then report.AppendLine(ComboBox3.Items(row).ToString() & ": it " & this.it & " A < Iz " & Math.Round(this.Iz, 2) & " A")
             Catch ex As Exception
                 report.AppendLine(ComboBox3.Items(row).ToString() & ": " & ex.Message)
             End Try
@@ -520,6 +542,9 @@ Public MustInherit Class CircuitEditorBase
             Else
                 this.PDSCID = sel._DeviceIn.Key
                 this.DeviceSettings = ElectricalOMCommon.DeviceIn.CopySettings(this.DeviceInSC, sel._DeviceSettings, True)
+                ' The rating the calculation reads: the setting of an adjustable device, else its rating.
+                this.Inn = If(this.DeviceSettings IsNot Nothing AndAlso this.DeviceSettings.Count > 0, this.DeviceInSC.getIr(this.DeviceSettings, False, False), this.DeviceInSC.Rating)
+                Inn = this.Inn
                 this.CPDPoles = If(this.IsPhPh, 2, sel.ComboBoxPoles.SelectedItem)
                 this.UseLimited = sel.CheckBoxCurrentLimiting.Checked
                 this.rcbo_type = sel.Comboboxrcbotype.SelectedItem
@@ -545,11 +570,10 @@ Public MustInherit Class CircuitEditorBase
     End Sub
 
 #Region "Import sizing (PDImportAutoSize)"
-    ''' <summary>The catalogue index of the selected cable, -1 when none.</summary>
+    ''' <summary>The line conductor's size, its row in ComboBox4 (compared before and after a sizing pass), -1 when none.</summary>
     Public ReadOnly Property ImportCableIndex As Integer
         Get
-            If ComboBox3.SelectedIndex < 0 OrElse ComboBox3.SelectedIndex >= cableIndexes.Count Then Return -1
-            Return cableIndexes(ComboBox3.SelectedIndex)
+            Return ComboBox4.SelectedIndex
         End Get
     End Property
 
@@ -577,14 +601,13 @@ Public MustInherit Class CircuitEditorBase
         Return Math.Max(this.VD_L1, Math.Max(this.VD_L2, this.VD_L3))
     End Function
 
-    ''' <summary>Steps the cable selection up within the listed cables while test fails; the
-    ''' element is recalculated with each size. False when the list ends first.</summary>
+    ''' <summary>Steps the line conductor of the element's own cable up one size at a time while
+    ''' test fails; the element is recalculated with each size. False when the sizes end first.</summary>
     Protected Function UpsizeWhile(test As Func(Of Boolean)) As Boolean
         If this Is Nothing Then Return False
         While test()
-            If Not cableFound OrElse ComboBox3.SelectedIndex + 1 >= ComboBox3.Items.Count Then Return False
-            ComboBox3.SelectedIndex += 1
-            cableChanged = True
+            If ComboBox4.SelectedIndex < 0 OrElse ComboBox4.SelectedIndex + 1 >= ComboBox4.Items.Count Then Return False
+            ComboBox4.SelectedIndex += 1
             ApplyAndCalc()
         End While
         Return True
@@ -592,7 +615,7 @@ Public MustInherit Class CircuitEditorBase
 
     Public Function ImportSizeCableForCurrent() As Boolean
         ApplyAndCalc()
-        Return UpsizeWhile(Function() this.Iz < Math.Abs(this.Ib))
+        Return UpsizeWhile(AddressOf CapacityFails)
     End Function
 
     Public Function ImportUpsizeForOwnVD(limit As Double) As Boolean

@@ -13,8 +13,6 @@ Public Class FinalCircuitEditor
     Public WithEvents ComboBox10 As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
     Public WithEvents TextBox2 As New TextBox
     Public WithEvents NumericUpDown2 As New NumericUpDown With {.DecimalPlaces = 2, .Maximum = 1, .Value = 1}
-    Public WithEvents ComboBox4 As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
-    Public WithEvents ComboBox8 As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
     Public WithEvents CheckBox14 As New CheckBox With {.Text = "Ring circuit"}
     Public WithEvents TextBox22 As New TextBox
     Public WithEvents NumericUpDown8 As New NumericUpDown With {.DecimalPlaces = 2, .Maximum = 100000}
@@ -138,15 +136,6 @@ Public Class FinalCircuitEditor
             DescriptionShowPf = this.ShowPf
             DescriptionShowDutyIb = this.ShowDutyIb
             DescriptionShowLoadEndVolts = this.ShowLoadEndVolts
-            ' The line and cpc conductor sizes, as the minimum sizes update (MinCableSizes) sets them.
-            ComboBox4.Items.Clear()
-            ComboBox8.Items.Clear()
-            For Each csa As Double In CPCSizes
-                ComboBox4.Items.Add(csa)
-                ComboBox8.Items.Add(csa)
-            Next
-            ComboBox4.SelectedIndex = ComboBox4.Items.IndexOf(this.s1)
-            ComboBox8.SelectedIndex = ComboBox8.Items.IndexOf(this.s2)
         Finally
             flag_load = prevLoad
         End Try
@@ -169,8 +158,6 @@ Public Class FinalCircuitEditor
         this._MotorStartingVoltageDrop = CDbl(NumericUpDownMotorStartingVoltageDropLimit.Value)
         this._UseMotorContribution = CheckBoxMotorContrubution.Checked
         this._useMotorStartingVoltageDrop = CheckBoxMotorStartingVoltage.Checked
-        If ComboBox4.SelectedItem IsNot Nothing Then this.s1 = CDbl(ComboBox4.SelectedItem)
-        If ComboBox8.SelectedItem IsNot Nothing Then this.s2 = CDbl(ComboBox8.SelectedItem)
     End Sub
 
     Private Sub PVEditor_OnChange() Handles PVEditor.OnChange
@@ -186,6 +173,7 @@ Public Class FinalCircuitEditor
         If this Is Nothing Then Exit Sub
         Ib = this.Ib
         Iz = this.Iz
+        it = this.it
         Dim kw = this.watt / 1000.0
         Dim pf = If(this.pf > 0, this.pf, 1.0)
         Dim kva = kw / pf

@@ -242,6 +242,7 @@ Partial Public Class main
 
         ' The conductor's impedance for the size it has now.
         If board Is Nothing Then _set_conductor_from_cable(element)
+        _set_iz(element)
 
         ' Voltage drop of the cable, per line (_cable_vd_per), over the length factor set here.
         Dim lf As Double = If(board Is Nothing, SetLengthFactor(element), element.LengthFactor)
@@ -493,6 +494,31 @@ Partial Public Class main
         ' A board's single-phase ways take the same conductor, as Part1 falls back to when none is set.
         If TypeOf element Is db Then element.R1_1ph = element.R1 : element.X1_1ph = element.X1
         If ta IsNot Nothing AndAlso ta.ContainsKey(key) AndAlso IsNumeric(ta(key)) Then element.it = CDbl(ta(key))
+    End Sub
+
+    ''' <summary>
+    ''' The current-carrying capacity the cable needs (Iz), which the reports and the circuit grid
+    ''' hold against its tabulated it: the overload setting that protects it (the device's effective
+    ''' rating, a motor's starter overload; the design current where there is none or it is omitted)
+    ''' over the correction factors the element holds, per parallel cable (a ring's two legs too).
+    ''' Under NEC the element's own CalcIzNEC writes Iz and the allowable it_allowable.
+    ''' </summary>
+    Private Shared Sub _set_iz(element As element)
+        Dim ib As Double = Math.Abs(element.Ib)
+        Dim inn As Double = 0
+        If element.TypeElement IsNot Nothing AndAlso element.TypeElement.IsMotor AndAlso element.UseMotorStarter Then
+            inn = element.getMotorStarterRatingForCableSizing()
+        ElseIf element.useCPD AndAlso Not element.OmitIn AndAlso element.Inn > 0 Then
+            Dim voltStep As Double = element.VoltageStepForFaultLevel
+            inn = element.getInnEffective(element.Inn, element, voltStep, Nothing)
+        End If
+        If GlobalData.CoreRegulation = GlobalData.EnumCoreRegulation.NEC_USA Then
+            element.CalcIzNEC(ib, inn)
+            Exit Sub
+        End If
+        Dim ck As Double = calcCorrectionFactor(element)
+        Dim cables As Integer = Math.Max(1, element.ParallelCables) * If(element.ring = 4, 2, 1)
+        element.Iz = If(element.HideConductor OrElse Not ck > 0, 0, Math.Round(Math.Max(ib, inn) / ck / cables, 2))
     End Sub
 
     ''' <summary>The rms fault the current-limiting devices up to the supply let through.</summary>

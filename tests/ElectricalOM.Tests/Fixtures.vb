@@ -120,10 +120,16 @@ Friend Module Registered
         field.SetValue(Nothing, [Enum].Parse(field.FieldType, method))
     End Sub
 
-    ''' <summary>The project window the main window opens at its start.</summary>
+    ''' <summary>
+    ''' The project window the main window opens at its start. Its load checks the stored serial, which
+    ''' is not here, and each calculation reads that check back into IsReg: the test sets the count a
+    ''' passed check leaves (its import and EAC entries, not 3).
+    ''' </summary>
     Function OpenProject() As Global.ElectricalOM.main
         Dim window = OpenMainWindow()
-        Return window.MdiChildren.OfType(Of Global.ElectricalOM.main)().Single()
+        Dim project = window.MdiChildren.OfType(Of Global.ElectricalOM.main)().Single()
+        Ui.SetMember(project, "_tot", 0)
+        Return project
     End Function
 
     ''' <summary>A three-phase supply, inserted from its menu item.</summary>

@@ -108,7 +108,7 @@ Public Class TreeNode
         [DBTreeNode] = DB
         [section_of_switchboard] = DB
         [TypeDB] = DB
-        [db_circuit] = DB
+        [db_circuit] = FC
         [CircuitLine] = DB
         [Circuits] = DB
         [cpd] = DB
