@@ -704,11 +704,6 @@ Partial Class CreateCertificate
         Me.ImageList1.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList1.Images.SetKeyName(0, "power_icon.png")
-        Me.ImageList1.Images.SetKeyName(1, "fire_icon2.png")
-        Me.ImageList1.Images.SetKeyName(2, "emergeny_lights.png")
-        Me.ImageList1.Images.SetKeyName(3, "power_icon.png")
-        Me.ImageList1.Images.SetKeyName(4, "2016.png")
         '
         'Panel1
         '
