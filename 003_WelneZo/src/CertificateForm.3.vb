@@ -12,6 +12,8 @@ Partial Public Class CertificateForm
         ToolStripButtonStopAutoRefresh.Checked = (_c.StopAutoRefresh)
 
         _certificate_control = certificate_control
+        _certificate_control.Dock = DockStyle.Fill
+        ToolStripContainer1.ContentPanel.Controls.Add(_certificate_control)
         ' Captured once at Init. Later changes to Text do not update it.
         _text = Me.Text
         ToolStripButtonAttachments.Visible = False
