@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class EICR_Report
     Inherits DevExpress.XtraReports.UI.XtraReport
 

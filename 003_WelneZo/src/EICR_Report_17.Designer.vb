@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class EICR_Report_17
     Inherits DevExpress.XtraReports.UI.XtraReport
 

@@ -2,6 +2,7 @@ Imports System.ComponentModel
 Imports DevExpress.XtraPrinting
 Imports DevExpress.XtraReports.UI
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class EIC_Report_Page1
     Inherits DevExpress.XtraReports.UI.XtraReport
 

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class EIC_Report_Page1_22
     Inherits DevExpress.XtraReports.UI.XtraReport
 

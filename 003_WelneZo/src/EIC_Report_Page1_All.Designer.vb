@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class EIC_Report_Page1_All
     Inherits DevExpress.XtraReports.UI.XtraReport
 

@@ -1,6 +1,7 @@
 Imports DevExpress.DataAccess.ObjectBinding
 Imports DevExpress.XtraPrinting
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class EIC_Report_Page1_OnePerson_26
     Inherits DevExpress.XtraReports.UI.XtraReport
 

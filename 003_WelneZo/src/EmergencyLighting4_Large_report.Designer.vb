@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class EmergencyLighting4_Large_report
     Inherits DevExpress.XtraReports.UI.XtraReport
 

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class FireAlarm3_Design_Report
     Inherits DevExpress.XtraReports.UI.XtraReport
 

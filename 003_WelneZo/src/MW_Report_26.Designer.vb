@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class MW_Report_26
     Inherits DevExpress.XtraReports.UI.XtraReport
 

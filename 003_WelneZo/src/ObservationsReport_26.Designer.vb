@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class ObservationsReport_26
     Inherits DevExpress.XtraReports.UI.XtraReport
 

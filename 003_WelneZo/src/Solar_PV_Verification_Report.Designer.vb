@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class Solar_PV_Verification_Report
     Inherits DevExpress.XtraReports.UI.XtraReport
 

@@ -72,6 +72,56 @@ Public Class EditorJobTests
         End Using
     End Sub
 
+    Public Shared ReadOnly Property Certificates2026 As IEnumerable(Of Object())
+        Get
+            Return {New Object() {CInt(CertificateBase.EnumCertificateType.ElectricalInstallation)},
+                    New Object() {CInt(CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport)},
+                    New Object() {CInt(CertificateBase.EnumCertificateType.MinorWork)}}
+        End Get
+    End Property
+
+    ''' <summary>The 2026 certificates print from their editor (as for a submission) with the client, address, engineer and a test value.</summary>
+    <Theory, MemberData(NameOf(Certificates2026))>
+    Public Sub Certificate2026PrintsFromItsEditor(tag As Integer)
+        Using db As New TempDatabase
+            Dim uk As New UKForms With {._main = New FireAlarmDwellingReportTests.TestMain}
+            uk.GridControl1.DataSource = New List(Of CertificateBase)
+            Dim c = UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2026, tag, False)
+            Dim t As New DBTest(Nothing, c, False, 1) With {.Description = "DB1"}
+            t.AddDBRow(New DBRow(Nothing, t, 1) With {.CircuitNo = "1", .Description = "Sockets", .Zs = "0.83"})
+            Select Case True
+                Case TypeOf c Is ElectricalInstallationCertificate
+                    CType(c, ElectricalInstallationCertificate).P1_Client = "Mrs Ada Smith"
+                    CType(c, ElectricalInstallationCertificate).P1_InstallationAddress = "12 Mill Lane"
+                    CType(c, ElectricalInstallationCertificate).P2_Inspection = "John Tester"
+                    c.AddDBTest(t)
+                Case TypeOf c Is ElectricalInstallationConditionReport
+                    CType(c, ElectricalInstallationConditionReport).P1_Client = "Mrs Ada Smith"
+                    CType(c, ElectricalInstallationConditionReport).P1_C_OccupierAddress = "12 Mill Lane"
+                    CType(c, ElectricalInstallationConditionReport).P2_G_InspectionName = "John Tester"
+                    c.AddDBTest(t)
+                Case Else
+                    CType(c, MinorWorksCertificate).ClientAddress = "Mrs Ada Smith"
+                    CType(c, MinorWorksCertificate).InstallationAddress = "12 Mill Lane"
+                    CType(c, MinorWorksCertificate).Inspection_Name = "John Tester"
+                    CType(c, MinorWorksCertificate).P3_MeasuredZs = "0.83"
+            End Select
+            Dim frm As New CertificateForm
+            frm.Init(UKForms.GetCertificateControl(c), c, uk)
+
+            Dim text = PdfText(frm.getCertPdf())
+            For Each expected In {"Mrs Ada Smith", "12 Mill Lane", "John Tester", "0.83"}
+                Assert.Contains(expected, text)
+            Next
+        End Using
+    End Sub
+
+    Friend Shared Function PdfText(file As String) As String
+        Using p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Return p.StandardOutput.ReadToEnd()
+        End Using
+    End Function
+
     ''' <summary>Stands in for the main window with an empty project: no boards.</summary>
     Public Class TestMain
         Public Function getAllDBsForUKForms(ByRef map As Dictionary(Of String, element)) As List(Of db)
