@@ -1,6 +1,6 @@
 ''' <summary>
-''' The schedule of test results of a distribution board (DBCircuitResultsDataSet, table Result):
-''' one row a circuit.
+''' The schedule of test results of a distribution board (DBCircuitResultsDataSet): the board's row
+''' (table DB), then one row a circuit (table Result).
 ''' </summary>
 Public Class DBCircuitResultsReport_18
     Inherits ListReport
@@ -17,6 +17,26 @@ Public Class DBCircuitResultsReport_18
     Public Sub New()
         MyBase.New("SCHEDULE OF TEST RESULTS", "Result", ResultColumns, "Color", "HasCalc")
         Landscape = True
+        AddBoardRow(Me)
+    End Sub
+
+    ''' <summary>The board's row (table DB: designation, location, Zs, Ipf) between the title and its circuits' captions.</summary>
+    Friend Shared Sub AddBoardRow(r As ListReport)
+        Dim header = r.Bands.OfType(Of DevExpress.XtraReports.UI.ReportHeaderBand).First()
+        For Each t In header.Controls.OfType(Of DevExpress.XtraReports.UI.XRTable)()
+            t.TopF += 25
+        Next
+        header.HeightF += 25
+        Dim row As New DevExpress.XtraReports.UI.XRTableRow
+        For Each f In {"DB designation|Description", "Location|Location", "Zs at DB (Ω)|zs", "Ipf at DB (kA)|Ip"}
+            row.Cells.Add(New DevExpress.XtraReports.UI.XRTableCell With {.Text = f.Split("|"c)(0), .WidthF = 90})
+            Dim cell As New DevExpress.XtraReports.UI.XRTableCell With {.WidthF = 110}
+            cell.ExpressionBindings.Add(New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[DB." & f.Split("|"c)(1) & "]"))
+            row.Cells.Add(cell)
+        Next
+        Dim board As New DevExpress.XtraReports.UI.XRTable With {.BoundsF = New RectangleF(0, 33, 800, 22), .Borders = DevExpress.XtraPrinting.BorderSide.All}
+        board.Rows.Add(row)
+        header.Controls.Add(board)
     End Sub
 End Class
 
@@ -37,6 +57,7 @@ Public Class DBCircuitResultsReport_18_2RCD
             {"RCD_time_In", "ms @IΔn", "40", ""}, {"RCD_time_5In", "ms @5IΔn", "40", ""}, {"RCD_test_operation", "Test", "30", ""},
             {"RemarksCircuit", "Remarks", "100", ""}}, "Color", "HasCalc")
         Landscape = True
+        DBCircuitResultsReport_18.AddBoardRow(Me)
     End Sub
 End Class
 
@@ -49,5 +70,6 @@ Public Class BS7909_G2_Report
     Public Sub New()
         MyBase.New("SCHEDULE G2 - TEST RESULTS", "Result", DBCircuitResultsReport_18.ResultColumns, "Color", "HasCalc")
         Landscape = True
+        DBCircuitResultsReport_18.AddBoardRow(Me)
     End Sub
 End Class

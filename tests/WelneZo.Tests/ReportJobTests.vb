@@ -23,7 +23,7 @@ Public Class ReportJobTests
     <Fact>
     Public Sub ScheduleOfTestResultsPrintsEachCircuitOfTheBoard()
         Dim c As CertificateBase = UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2022, CertificateBase.EnumCertificateType.ElectricalInstallation, False)
-        Dim t As New DBTest(Nothing, c, False, 1) With {.Description = "DB1", .Zs = "0.35"}
+        Dim t As New DBTest(Nothing, c, False, 1) With {.Description = "DB1", .Location = "Board room", .Zs = "0.35"}
         t.AddDBRow(New DBRow With {.CircuitNo = "1", .Description = "Lights", .Zs = "0.8", .HideRow = False})
         t.AddDBRow(New DBRow With {.CircuitNo = "2", .Description = "Sockets", .Zs = "0.6"})
         t.AddDBRow(New DBRow With {.CircuitNo = "3", .Description = "Hidden", .HideRow = True})
@@ -36,8 +36,13 @@ Public Class ReportJobTests
         Assert.Equal("0.6", data.Result(1).Zs)
         Assert.Equal("DB1", data.DB(0).Description)
         Assert.True(report.Pages.Count > 0)
-        Dim pdf = ExportPdf(report)
-        Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(pdf, 0, 4))
+        ' The board's row prints above its circuits.
+        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+        report.ExportToPdf(file)
+        Dim text = EditorJobTests.PdfText(file)
+        IO.File.Delete(file)
+        Assert.Matches("DB designation\s+DB1\s+Location\s+Board room\s+Zs at DB \(Ω\)\s+0.35", text)
+        Assert.True(text.IndexOf("DB1") < text.IndexOf("Lights"), text)
     End Sub
 
     <Fact>
