@@ -5,7 +5,7 @@ Imports Mono.Data.Sqlite
 ''' The UK forms database: one SQLite file (Mono.Data.Sqlite over the system libsqlite3) in the UK
 ''' forms data folder, or in the shared folder chosen in DatabaseSettings. Its schema is the
 ''' DataSetUKForms schema: each typed table is a database table with the same columns, created on
-''' first use.
+''' first use with the settings row.
 ''' </summary>
 Public NotInheritable Class UKFormsDatabase
 
@@ -44,7 +44,7 @@ Public NotInheritable Class UKFormsDatabase
         Return conn
     End Function
 
-    ''' <summary>Creates each table of DataSetUKForms that the database lacks.</summary>
+    ''' <summary>Creates each table of DataSetUKForms that the database lacks, and the settings row.</summary>
     Public Shared Sub CreateTables(conn As SqliteConnection)
         Using ds As New DataSetUKForms()
             For Each t As DataTable In ds.Tables
@@ -53,6 +53,11 @@ Public NotInheritable Class UKFormsDatabase
                     cmd.ExecuteNonQuery()
                 End Using
             Next
+        End Using
+        ' The settings row the program reads from its first use, as the original database held it.
+        Using cmd As SqliteCommand = conn.CreateCommand()
+            cmd.CommandText = "INSERT INTO [Settings] ([ID]) SELECT 1 WHERE NOT EXISTS (SELECT 1 FROM [Settings])"
+            cmd.ExecuteNonQuery()
         End Using
     End Sub
 

@@ -13,11 +13,8 @@ Public Class ProgramJobTests
 
     Private Shared Sub SaveSettingsRow(fill As Action(Of DataSetUKForms.SettingsRow))
         Dim ta As New SettingsTableAdapter()
-        Dim t As New DataSetUKForms.SettingsDataTable()
-        Dim s As DataSetUKForms.SettingsRow = t.NewSettingsRow()
-        s.ID = 1
-        fill(s)
-        t.AddSettingsRow(s)
+        Dim t As DataSetUKForms.SettingsDataTable = ta.GetData()
+        fill(t(0))
         ta.Update(t)
     End Sub
 
@@ -38,9 +35,32 @@ Public Class ProgramJobTests
     <Fact>
     Public Sub SettingsRowIsReadBackBySettingsDialog()
         Using db As New TempDatabase()
-            Assert.Null(UKFormsSettings.GetSettings())
+            ' A new database holds the settings row, with nothing set yet.
+            Assert.Null(UKFormsSettings.GetSettings().DefaultNextInspection)
             SaveSettingsRow(Sub(s) s.DefaultNextInspection = "5 years")
             Assert.Equal("5 years", UKFormsSettings.GetSettings().DefaultNextInspection)
+        End Using
+    End Sub
+
+    ''' <summary>Two engineers added to a company from the engineers list of a new database, before any setting is saved.</summary>
+    <Fact>
+    Public Sub EngineersAreAddedOnANewDatabase()
+        Using db As New TempDatabase()
+            UKForms.CompanyTA.Insert("co1", "Sparks Ltd", "", "", "", "", "", "", "", "", "", "", "", "", "", False, True, True, True, "")
+            Dim texts As New List(Of String)
+            Using f As New EngineersList
+                f.GetType().GetField("SelectedCompanyID", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(f, "co1")
+                f.Show()
+                For Each name In {"Ann Smith", "Bob Jones"}
+                    texts.AddRange(Answering(Of EngineerEdit)(Sub() CType(Member(f, "Button1"), Button).PerformClick(),
+                        Sub(edit)
+                            CType(Member(edit, "OrganisationTextEdit"), DevExpress.XtraEditors.TextEdit).EditValue = name
+                            CType(Member(edit, "OK_Button"), Button).PerformClick()
+                        End Sub))
+                Next
+            End Using
+            Assert.Empty(texts)
+            Assert.Equal({"Ann Smith", "Bob Jones"}, UKForms.EngineersTA.GetData().Select(Function(r) r.FullName).OrderBy(Function(n) n).ToArray())
         End Using
     End Sub
 
