@@ -2,8 +2,9 @@ Imports System.Reflection
 Imports DevExpress.XtraEditors
 
 ''' <summary>
-''' A certificate page with an edit for each text or yes/no entry the certificate type itself
-''' declares: a text box for a String property, a check box for a Boolean one.
+''' A certificate page with an edit for each text or yes/no entry the certificate type and its
+''' bases below CertificateBase declare (such as the client and installation of CertificateGeneral):
+''' a text box for a String (or untyped) property, a check box for a Boolean one.
 ''' </summary>
 Public Class CertificatePropertiesPage
     Inherits UserControl
@@ -17,10 +18,10 @@ Public Class CertificatePropertiesPage
         table.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 320))
         table.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 520))
         Dim row As Integer = 0
-        For Each p In certificateType.GetProperties(BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
-            If Not p.CanWrite OrElse p.GetIndexParameters().Length > 0 Then Continue For
+        For Each p In certificateType.GetProperties(BindingFlags.Public Or BindingFlags.Instance)
+            If Not p.CanWrite OrElse p.GetIndexParameters().Length > 0 OrElse p.DeclaringType.IsAssignableFrom(GetType(ElectricalOMCommon.CertificateBase)) Then Continue For
             Dim edit As Control
-            If p.PropertyType Is GetType(String) Then
+            If p.PropertyType Is GetType(String) OrElse p.PropertyType Is GetType(Object) Then
                 edit = New TextEdit With {.Width = 500}
             ElseIf p.PropertyType Is GetType(Boolean) Then
                 edit = New CheckEdit With {.Width = 500}

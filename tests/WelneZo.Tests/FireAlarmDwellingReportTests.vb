@@ -20,15 +20,20 @@ Public Class FireAlarmDwellingReportTests
         Return c
     End Function
 
-    ''' <summary>The editor prints the certificate (as for an e-mail submission) with its client and its own entries.</summary>
+    ''' <summary>The editor prints the certificate (as for an e-mail submission) with the client and address typed on its page, and its own entries.</summary>
     <Fact>
     Public Sub DwellingCertificatePrintsFromItsEditor()
         Using db As New TempDatabase
             Dim uk As New UKForms With {._main = New TestMain}
             uk.GridControl1.DataSource = New List(Of CertificateBase)
             Dim c = NewDwelling()
+            c.P1_Client = Nothing
             Dim frm As New CertificateForm
-            frm.Init(UKForms.GetCertificateControl(c), c, uk)
+            Dim pages = UKForms.GetCertificateControl(c)
+            frm.Init(pages, c, uk)
+            ' The client and the installation address are typed on the certificate's page.
+            pages.Controls.Find("P1_Client", True).Single().Text = "Mrs Ada Smith"
+            pages.Controls.Find("InstallationAddress", True).Single().Text = "4 Elm Row"
 
             Dim file = frm.getCertPdf()
             Dim text As String
@@ -36,7 +41,7 @@ Public Class FireAlarmDwellingReportTests
                 text = p.StandardOutput.ReadToEnd()
                 p.WaitForExit()
             End Using
-            For Each expected In {"DETAILS OF THE CLIENT", "Mrs Ada Smith", "SPECIFICATION", "SystemGrade", "D1", "LD2", "Commissioning HeatTest", "Passed", "DETAILS OF THE ELECTRICAL CONTRACTOR"}
+            For Each expected In {"DETAILS OF THE CLIENT", "Mrs Ada Smith", "4 Elm Row", "SPECIFICATION", "SystemGrade", "D1", "LD2", "Commissioning HeatTest", "Passed", "DETAILS OF THE ELECTRICAL CONTRACTOR"}
                 Assert.Contains(expected, text)
             Next
         End Using
@@ -70,6 +75,7 @@ Public Class FireAlarmDwellingReportTests
     ''' <summary>Stands in for the main window: an empty project, and the report viewer's print right.</summary>
     Public Class TestMain
         Public ReadOnly Reportview1 As New ReportView
+        Public isSave As String
         Public Function getAllDBsForUKForms(ByRef map As Dictionary(Of String, element)) As List(Of db)
             Return New List(Of db)
         End Function
