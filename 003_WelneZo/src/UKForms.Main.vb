@@ -406,8 +406,11 @@ Partial Public Class UKForms
     ''' <summary>Creates a certificate in the project from CreateCertificate and opens it.</summary>
     Private Sub ToolStripButtonCreate_Click(sender As Object, e As EventArgs) Handles ToolStripButtonCreate.Click
         Dim f As New CreateCertificate
-        If f.ShowDialog(Me) <> DialogResult.OK OrElse f.TreeView1.SelectedNode Is Nothing OrElse f.TreeView1.SelectedNode.Parent Is Nothing Then Return
-        Dim c As CertificateBase = NewCertificate(CType(f.TreeView1.SelectedNode.Parent.Tag, CreateCertificate.EnumStandard), CInt(f.TreeView1.SelectedNode.Tag), f.ComboBoxCategory.SelectedIndex = 0)
+        ' The chosen form is kept as it is chosen: under Mono the tree forgets its selection with its handle when the dialog closes.
+        Dim chosen As TreeNode = Nothing
+        AddHandler f.TreeView1.AfterSelect, Sub(s, ev) chosen = ev.Node
+        If f.ShowDialog(Me) <> DialogResult.OK OrElse chosen Is Nothing OrElse chosen.Parent Is Nothing Then Return
+        Dim c As CertificateBase = NewCertificate(CType(chosen.Parent.Tag, CreateCertificate.EnumStandard), CInt(chosen.Tag), f.ComboBoxCategory.SelectedIndex = 0)
         If c Is Nothing Then
             MessageBox.Show("This certificate is not available", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return

@@ -1,0 +1,59 @@
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>The UK certificates tab of a project window, as its user works it: create, close, copy, save and reopen.</summary>
+Public Class UKCertificatesJobTests
+
+    Public Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+    End Sub
+
+    Private Shared Function EnterTab(project As Global.ElectricalOM.main, texts As List(Of String)) As WelneZo.UKForms
+        texts.AddRange(Answering(Of Form)(Sub() project.SetUKFormAddin(), Nothing))
+        texts.AddRange(Answering(Of Form)(Sub() project.UKFormsEnter(project.TabUKForms, EventArgs.Empty), Nothing))
+        Return CType(Member(project, "UKForms"), WelneZo.UKForms)
+    End Function
+
+    Private Shared Sub NoErrors(texts As List(Of String))
+        Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("Error")), String.Join(vbLf, texts))
+    End Sub
+
+    ''' <summary>
+    ''' Create opens its dialog; an installation certificate and a condition report chosen there open
+    ''' in the editor with their pages in it, and the editor's Close brings the list back.
+    ''' </summary>
+    <Fact>
+    Public Sub CreatedCertificatesOpenWithTheirPagesAndClose()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                Dim uk = EnterTab(project, texts)
+                project.TabControl2.SelectedTab = project.TabUKForms
+                For Each kind In {"Electrical Installation Certificate", "Electrical Installation Condition Report"}
+                    texts.AddRange(Answering(Of WelneZo.CreateCertificate)(Sub() Ctl(Of ToolStripItem)(uk, "ToolStripButtonCreate").PerformClick(),
+                        Sub(f)
+                            Dim tree = Ctl(Of TreeView)(f, "TreeView1")
+                            tree.SelectedNode = tree.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = kind)
+                            Ctl(Of Button)(f, "OK_Button").PerformClick()
+                        End Sub))
+                    NoErrors(texts)
+                    Dim editor = uk.ActiveCertificateForm
+                    Assert.True(editor IsNot Nothing, String.Join(vbLf, texts))
+                    Assert.True(editor.Contains(editor.TabPane1), "pages not in the editor")
+                    Assert.True(editor.TabPane1.Visible)
+
+                    texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripItem)(editor, "ToolStripButton1").PerformClick(), Nothing))
+                    NoErrors(texts)
+                    Assert.Null(uk.ActiveCertificateForm)
+                    Assert.True(editor.IsDisposed)
+                    Assert.True(uk.GridControl1.Visible)
+                Next
+                Assert.Equal({CInt(CertificateBase.EnumCertificateCategory.EIC_Domestic_26), CInt(CertificateBase.EnumCertificateCategory.EICR_Domestic_26)},
+                             project.ProjectData.Certificates.Select(Function(c) CInt(c.Category)))
+            End Sub)
+    End Sub
+
+End Class
