@@ -967,7 +967,8 @@ namespace DevExpress.XtraEditors
         public new RepositoryItemColorPickEdit Properties => (RepositoryItemColorPickEdit)base.Properties;
         public Color Color { get => EditValue is Color c ? c : EditValue is int i ? Color.FromArgb(i) : Properties.AutomaticColor; set => EditValue = value; }
         protected override string FormatValue(object value) => value is Color c ? (c.IsNamedColor ? c.Name : "#" + c.ToArgb().ToString("X8")) : base.FormatValue(value);
-        protected override void ShowValue(object value) { base.ShowValue(value); if (value is Color c) Box.BackColor = c; }
+        // The editor takes a colour with transparency (as the real one does); the box it shows shows its opaque part.
+        protected override void ShowValue(object value) { base.ShowValue(value); if (value is Color c) Box.BackColor = c.IsEmpty ? c : Color.FromArgb(255, c); }
         protected override void OnButtonClick(ButtonPressedEventArgs e)
         {
             using (var dlg = new ColorDialog { Color = Color })

@@ -56,4 +56,37 @@ Public Class UKCertificatesJobTests
             End Sub)
     End Sub
 
+    ''' <summary>The tab's Settings, and in it each dialog its buttons open (database, instruments, companies, e-mail submission), open and close.</summary>
+    <Fact>
+    Public Sub SettingsDialogsOpenAndClose()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                Dim uk = EnterTab(project, texts)
+                Dim shown As New List(Of String)
+                ' A colour saved empty (as the dialog's first OK on a new database saved it) comes back transparent.
+                GlobalData.UKFormsFAColor = Color.FromArgb(Color.Empty.ToArgb())
+                texts.AddRange(Answering(Of WelneZo.UKFormsSettings)(Sub() Ctl(Of ToolStripItem)(uk, "ToolStripButtonSettings").PerformClick(),
+                    Sub(settings)
+                        ' Button2 (engineers) is disabled in the dialog's design.
+                        For Each b In {"Button1", "Button3", "Button4", "Button5"}
+                            Dim button = Ctl(Of Button)(settings, b)
+                            CType(button.Parent.Parent, TabControl).SelectedTab = CType(button.Parent, TabPage)
+                            texts.AddRange(Answering(Of Form)(Sub() button.PerformClick(),
+                                Sub(dialog)
+                                    shown.Add(dialog.GetType().Name)
+                                    dialog.Close()
+                                End Sub))
+                        Next
+                        settings.Close()
+                    End Sub))
+                NoErrors(texts)
+                Assert.Equal({"DatabaseSettings", "TestInstrumentDevicesList", "CompaniesList", "EmailSubmission"}, shown)
+                Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is WelneZo.UKFormsSettings)
+                GlobalData.UKFormsFAColor = Color.Blue
+            End Sub)
+    End Sub
+
 End Class
