@@ -1446,9 +1446,10 @@ Public Class ElectricalInstallationCertificate
         ' SupplySettings is excluded from the property copy, so the report gets its own clone
         ' here.
         eicr.SupplySettings = Me.SupplySettings.Clone()
-        ' Set after the property copy so that the report's type is never the value copied from
-        ' this certificate.
+        ' Set after the property copy so that the report's type and ID are never the values copied
+        ' from this certificate.
         eicr.Type = EnumCertificateType.ElectricalInstallationConditionReport
+        eicr.ID = getGUID(False)
         For Each supp In Me.ExtraSupplies
             eicr.ExtraSupplies.Add(supp.Clone())
         Next

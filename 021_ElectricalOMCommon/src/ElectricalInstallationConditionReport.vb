@@ -1149,9 +1149,10 @@ Public Class ElectricalInstallationConditionReport
         ' SupplySettings is cloned rather than shared, as in Clone.
         NewCerteIC.SupplySettings = Me.SupplySettings.Clone()
 
-        ' Type is set after the property loop so that the certificate type wins over any
-        ' copied value.
+        ' Type and ID are set after the property loop so that the certificate type wins over any
+        ' copied value and the new certificate is stored apart from this report.
         NewCerteIC.Type = CertificateBase.EnumCertificateType.ElectricalInstallation
+        NewCerteIC.ID = Functions.getGUID(False)
         For Each supply As SupplySettings In ExtraSupplies
             NewCerteIC.ExtraSupplies.Add(supply.Clone())
         Next

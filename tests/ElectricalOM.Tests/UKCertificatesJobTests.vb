@@ -89,4 +89,72 @@ Public Class UKCertificatesJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The list menu's Copy (keeping the number) and Convert to condition report add certificates
+    ''' that the project saves beside the original; reopened, the project shows them with their values.
+    ''' </summary>
+    <Fact>
+    Public Sub CopiesAreSavedBesideTheOriginalAndComeBackOnReopen()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                Dim uk = EnterTab(project, texts)
+                Dim c = CType(WelneZo.UKForms.NewCertificate(WelneZo.CreateCertificate.EnumStandard.BS7671_2026, CertificateBase.EnumCertificateType.ElectricalInstallation, False), ElectricalInstallationCertificate)
+                c.ID = Functions.getGUID(False)
+                c.CertificateNumber = "EIC-7"
+                c.P1_Client = "Mrs Ada Smith"
+                Dim board As New DBTest(Nothing, c, False, 1) With {.Description = "DB1"}
+                board.AddDBRow(New DBRow(Nothing, board, 1) With {.CircuitNo = "1", .Zs = "0.83"})
+                c.AddDBTest(board)
+                project.ProjectData.Certificates.Add(c)
+                uk.LoadCertificates()
+                uk.GridView1.FocusedRowHandle = 0
+                texts.AddRange(AnsweringNo(Sub() Ctl(Of ToolStripItem)(uk, "CopyToolStripMenuItem").PerformClick()))
+                uk.GridView1.FocusedRowHandle = 0
+                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripItem)(uk, "ConvertToEICToolStripMenuItem").PerformClick(), Nothing))
+                Assert.Equal(3, project.ProjectData.Certificates.Count)
+
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-certs-" & Guid.NewGuid().ToString("N"))).FullName
+                project.FILENAME_PATH = IO.Path.Combine(folder, "Certificates.eom")
+                texts.AddRange(Answering(Of Form)(Sub() window.save(False, Nothing), Nothing))
+                NoErrors(texts)
+                Assert.Equal(3, project.ProjectData.Certificates.Select(Function(x) x.ID).Distinct().Count())
+
+                Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                Dim copy = IO.Path.Combine(folder, "Reopened.eom")
+                IO.File.Copy(project.FILENAME_PATH, copy)
+                window.openfromout = 1
+                GetType(Global.ElectricalOM.mainform).GetField("outopenfilename", flags).SetValue(window, copy)
+                texts.AddRange(Answering(Of Form)(Sub() GetType(Global.ElectricalOM.mainform).GetMethod("OpenFile", flags).Invoke(window, {Nothing, EventArgs.Empty}), Nothing))
+                Dim reopened = window.MdiChildren.OfType(Of Global.ElectricalOM.main)().Single(Function(m) m.FILENAME_PATH = copy)
+                Assert.Equal({"EIC-7", "EIC-7"}, reopened.ProjectData.Certificates.OfType(Of ElectricalInstallationCertificate)().Select(Function(x) x.CertificateNumber))
+                Assert.All(reopened.ProjectData.Certificates, Sub(x) Assert.Equal("Mrs Ada Smith", CallByName(x, "P1_Client", CallType.Get)))
+                Assert.All(reopened.ProjectData.Certificates, Sub(x) Assert.Equal("0.83", x.DBTests.Single().DBRows.Single().Zs))
+                Assert.Equal(3, EnterTab(reopened, texts).GridView1.RowCount)
+                NoErrors(texts)
+            End Sub)
+    End Sub
+
+    ''' <summary>Runs the action answering No to each question box, giving the boxes' texts.</summary>
+    Private Shared Function AnsweringNo(action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim idle As EventHandler =
+            Sub(s, e)
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+                    texts.Add(f.Text & ": " & CStr(Member(f, "msgbox_text")))
+                    f.DialogResult = DialogResult.No
+                Next
+            End Sub
+        AddHandler Application.Idle, idle
+        Try
+            action()
+        Finally
+            RemoveHandler Application.Idle, idle
+        End Try
+        Return texts
+    End Function
+
 End Class
