@@ -132,15 +132,9 @@ Public Class DataLayerTests
     <Fact>
     Public Sub YesNoColumnsLeftEmptyReadBackAsFalse()
         Using db As New TempDatabase()
-            Dim ta As New SettingsTableAdapter()
-            Dim t As New DataSetUKForms.SettingsDataTable()
-            Dim s As DataSetUKForms.SettingsRow = t.NewSettingsRow()
-            s.ID = 1
-            s.DefaultNextInspection = "5 years"
-            t.AddSettingsRow(s)
-            ta.Update(t)
-            Dim back As DataSetUKForms.SettingsRow = ta.GetData().Single()
-            Assert.Equal("5 years", back.DefaultNextInspection)
+            ' The settings row a new database holds is written with its ID alone.
+            Dim back As DataSetUKForms.SettingsRow = New SettingsTableAdapter().GetData().Single()
+            Assert.Null(back.DefaultNextInspection)
             Assert.False(back.DefaultReminderNextInspection)
             Assert.False(back.UseMaxZs80)
         End Using

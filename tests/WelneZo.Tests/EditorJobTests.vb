@@ -116,6 +116,42 @@ Public Class EditorJobTests
         End Using
     End Sub
 
+    ''' <summary>Status set to Completed in the editor mails the certificate with its PDF to the submission relay (a listener on this machine).</summary>
+    <Fact>
+    Public Sub CompletedCertificateIsMailedWithItsPdf()
+        Using db As New TempDatabase
+            Dim server As New EmailRelayTests.OneMailServer()
+            Dim reg = Functions.ValitadeRegistry()
+            reg.SetValue("email_relay_host", "127.0.0.1")
+            reg.SetValue("email_relay_port", server.Port)
+            reg.SetValue("email_submission", True)
+            reg.SetValue("email_submission_email", "inspector@example.org")
+            Try
+                Dim uk As New UKForms With {._main = New FireAlarmDwellingReportTests.TestMain}
+                uk.GridControl1.DataSource = New List(Of CertificateBase)
+                Dim c = UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2026, CertificateBase.EnumCertificateType.MinorWork, False)
+                c.ID = Functions.getGUID(False)
+                c.CertificateNumber = "MW-12"
+                Dim frm As New CertificateForm
+                frm.Init(UKForms.GetCertificateControl(c), c, uk)
+                Dim texts = Answering(Of CertificateStatus)(Sub() CType(Member(frm, "ButtonStatus"), ToolStripItem).PerformClick(),
+                    Sub(dialog)
+                        CType(Member(dialog, "RadioButtonCompleted"), RadioButton).Checked = True
+                        CType(Member(dialog, "OK_Button"), Button).PerformClick()
+                    End Sub)
+                server.WaitDone()
+                Assert.Equal(CertificateBase.CertificateStatus.Completed, c.Status)
+                Assert.Contains(texts, Function(t) t.Contains("successful submission"))
+                Assert.Contains("Subject: Contoso - MW-12", server.Data)
+                Assert.Contains("application/pdf", server.Data)
+            Finally
+                For Each v In {"email_relay_host", "email_relay_port", "email_submission", "email_submission_email"}
+                    reg.DeleteValue(v, False)
+                Next
+            End Try
+        End Using
+    End Sub
+
     Friend Shared Function PdfText(file As String) As String
         Using p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Return p.StandardOutput.ReadToEnd()

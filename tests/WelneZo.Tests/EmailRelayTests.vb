@@ -17,7 +17,7 @@ Public Class EmailRelayTests
     End Sub
 
     ''' <summary>Answers one SMTP session and keeps the message data it receives.</summary>
-    Private Class OneMailServer
+    Friend Class OneMailServer
         Private ReadOnly listener As New TcpListener(IPAddress.Loopback, 0)
         Private ReadOnly worker As Thread
         Public Data As String = ""
