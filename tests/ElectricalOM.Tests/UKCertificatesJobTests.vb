@@ -66,7 +66,7 @@ Public Class UKCertificatesJobTests
                 texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
                 Dim uk = EnterTab(project, texts)
                 Dim shown As New List(Of String)
-                ' A colour saved empty (as the dialog's first OK on a new database saved it) comes back transparent.
+                ' A colour saved empty (as the dialog's OK saved it while a new database held no settings row) comes back transparent.
                 GlobalData.UKFormsFAColor = Color.FromArgb(Color.Empty.ToArgb())
                 texts.AddRange(Answering(Of WelneZo.UKFormsSettings)(Sub() Ctl(Of ToolStripItem)(uk, "ToolStripButtonSettings").PerformClick(),
                     Sub(settings)
