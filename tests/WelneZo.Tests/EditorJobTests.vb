@@ -43,7 +43,7 @@ Public Class EditorJobTests
         End Get
     End Property
 
-    ''' <summary>Each family of created certificate opens in the editor and is saved from it.</summary>
+    ''' <summary>Each family of created certificate opens in the editor, is saved from it and closes.</summary>
     <Theory, MemberData(NameOf(Families))>
     Public Sub CreatedCertificateOpensInTheEditorAndSaves(standard As CreateCertificate.EnumStandard, tag As Integer)
         Using db As New TempDatabase
@@ -55,6 +55,8 @@ Public Class EditorJobTests
             frm.Init(UKForms.GetCertificateControl(c), c, uk)
             frm.FillAll()
             Assert.Equal("Job 17", c.CertificateDescription)
+            frm.CloseCertificate()
+            Assert.True(frm.IsDisposed)
         End Using
     End Sub
 
