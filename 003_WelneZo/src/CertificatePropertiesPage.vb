@@ -3,7 +3,7 @@ Imports DevExpress.XtraEditors
 
 ''' <summary>
 ''' A certificate page with an edit for each text or yes/no entry the certificate type and its
-''' bases below CertificateBase declare (such as the client and installation of CertificateGeneral):
+''' bases below CertificateBase declare (such as the client and installation of CertificateGeneral, first):
 ''' a text box for a String (or untyped) property, a check box for a Boolean one.
 ''' </summary>
 Public Class CertificatePropertiesPage
@@ -18,7 +18,7 @@ Public Class CertificatePropertiesPage
         table.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 320))
         table.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 520))
         Dim row As Integer = 0
-        For Each p In certificateType.GetProperties(BindingFlags.Public Or BindingFlags.Instance)
+        For Each p In certificateType.GetProperties(BindingFlags.Public Or BindingFlags.Instance).OrderBy(Function(x) x.DeclaringType Is certificateType)
             If Not p.CanWrite OrElse p.GetIndexParameters().Length > 0 OrElse p.DeclaringType.IsAssignableFrom(GetType(ElectricalOMCommon.CertificateBase)) Then Continue For
             Dim edit As Control
             If p.PropertyType Is GetType(String) OrElse p.PropertyType Is GetType(Object) Then
