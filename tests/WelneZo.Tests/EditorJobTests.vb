@@ -43,7 +43,7 @@ Public Class EditorJobTests
         End Get
     End Property
 
-    ''' <summary>Each family of created certificate opens in the editor and is saved from it.</summary>
+    ''' <summary>Each family of created certificate opens in the editor, is saved from it and closes.</summary>
     <Theory, MemberData(NameOf(Families))>
     Public Sub CreatedCertificateOpensInTheEditorAndSaves(standard As CreateCertificate.EnumStandard, tag As Integer)
         Using db As New TempDatabase
@@ -55,6 +55,8 @@ Public Class EditorJobTests
             frm.Init(UKForms.GetCertificateControl(c), c, uk)
             frm.FillAll()
             Assert.Equal("Job 17", c.CertificateDescription)
+            frm.CloseCertificate()
+            Assert.True(frm.IsDisposed)
         End Using
     End Sub
 
@@ -71,6 +73,92 @@ Public Class EditorJobTests
             Next
         End Using
     End Sub
+
+    Public Shared ReadOnly Property Certificates2026 As IEnumerable(Of Object())
+        Get
+            Return {New Object() {CInt(CertificateBase.EnumCertificateType.ElectricalInstallation)},
+                    New Object() {CInt(CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport)},
+                    New Object() {CInt(CertificateBase.EnumCertificateType.MinorWork)}}
+        End Get
+    End Property
+
+    ''' <summary>The 2026 certificates print from their editor (as for a submission) with the client, address, engineer and a test value.</summary>
+    <Theory, MemberData(NameOf(Certificates2026))>
+    Public Sub Certificate2026PrintsFromItsEditor(tag As Integer)
+        Using db As New TempDatabase
+            Dim uk As New UKForms With {._main = New FireAlarmDwellingReportTests.TestMain}
+            uk.GridControl1.DataSource = New List(Of CertificateBase)
+            Dim c = UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2026, tag, False)
+            Dim t As New DBTest(Nothing, c, False, 1) With {.Description = "DB1"}
+            t.AddDBRow(New DBRow(Nothing, t, 1) With {.CircuitNo = "1", .Description = "Sockets", .Zs = "0.83"})
+            Select Case True
+                Case TypeOf c Is ElectricalInstallationCertificate
+                    CType(c, ElectricalInstallationCertificate).P1_Client = "Mrs Ada Smith"
+                    CType(c, ElectricalInstallationCertificate).P1_InstallationAddress = "12 Mill Lane"
+                    CType(c, ElectricalInstallationCertificate).P2_Inspection = "John Tester"
+                    c.AddDBTest(t)
+                Case TypeOf c Is ElectricalInstallationConditionReport
+                    CType(c, ElectricalInstallationConditionReport).P1_Client = "Mrs Ada Smith"
+                    CType(c, ElectricalInstallationConditionReport).P1_C_OccupierAddress = "12 Mill Lane"
+                    CType(c, ElectricalInstallationConditionReport).P2_G_InspectionName = "John Tester"
+                    c.AddDBTest(t)
+                Case Else
+                    CType(c, MinorWorksCertificate).ClientAddress = "Mrs Ada Smith"
+                    CType(c, MinorWorksCertificate).InstallationAddress = "12 Mill Lane"
+                    CType(c, MinorWorksCertificate).Inspection_Name = "John Tester"
+                    CType(c, MinorWorksCertificate).P3_MeasuredZs = "0.83"
+            End Select
+            Dim frm As New CertificateForm
+            frm.Init(UKForms.GetCertificateControl(c), c, uk)
+
+            Dim text = PdfText(frm.getCertPdf())
+            For Each expected In {"Mrs Ada Smith", "12 Mill Lane", "John Tester", "0.83"}
+                Assert.Contains(expected, text)
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Status set to Completed in the editor mails the certificate with its PDF to the submission relay (a listener on this machine).</summary>
+    <Fact>
+    Public Sub CompletedCertificateIsMailedWithItsPdf()
+        Using db As New TempDatabase
+            Dim server As New EmailRelayTests.OneMailServer()
+            Dim reg = Functions.ValitadeRegistry()
+            reg.SetValue("email_relay_host", "127.0.0.1")
+            reg.SetValue("email_relay_port", server.Port)
+            reg.SetValue("email_submission", True)
+            reg.SetValue("email_submission_email", "inspector@example.org")
+            Try
+                Dim uk As New UKForms With {._main = New FireAlarmDwellingReportTests.TestMain}
+                uk.GridControl1.DataSource = New List(Of CertificateBase)
+                Dim c = UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2026, CertificateBase.EnumCertificateType.MinorWork, False)
+                c.ID = Functions.getGUID(False)
+                c.CertificateNumber = "MW-12"
+                Dim frm As New CertificateForm
+                frm.Init(UKForms.GetCertificateControl(c), c, uk)
+                Dim texts = Answering(Of CertificateStatus)(Sub() CType(Member(frm, "ButtonStatus"), ToolStripItem).PerformClick(),
+                    Sub(dialog)
+                        CType(Member(dialog, "RadioButtonCompleted"), RadioButton).Checked = True
+                        CType(Member(dialog, "OK_Button"), Button).PerformClick()
+                    End Sub)
+                server.WaitDone()
+                Assert.Equal(CertificateBase.CertificateStatus.Completed, c.Status)
+                Assert.Contains(texts, Function(t) t.Contains("successful submission"))
+                Assert.Contains("Subject: Contoso - MW-12", server.Data)
+                Assert.Contains("application/pdf", server.Data)
+            Finally
+                For Each v In {"email_relay_host", "email_relay_port", "email_submission", "email_submission_email"}
+                    reg.DeleteValue(v, False)
+                Next
+            End Try
+        End Using
+    End Sub
+
+    Friend Shared Function PdfText(file As String) As String
+        Using p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Return p.StandardOutput.ReadToEnd()
+        End Using
+    End Function
 
     ''' <summary>Stands in for the main window with an empty project: no boards.</summary>
     Public Class TestMain
