@@ -402,7 +402,7 @@ Public Class ProjectData
 
     Public Shared Function DeserializeObject(ByVal dir As String) As Object
         Dim binFormatter As New BinaryFormatter
-        Dim fl As System.IO.Stream = New System.IO.FileStream(dir, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
+        Dim fl As System.IO.Stream = New System.IO.FileStream(dir.Replace("\"c, IO.Path.DirectorySeparatorChar), System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
         DeserializeObject = binFormatter.Deserialize(fl)
         fl.Close()
     End Function

@@ -61,7 +61,7 @@ Public Module PublishDevs
   Dim t As New DeviceType(xtyp, m)
   Dim xm As New XElement("T", New XAttribute("I", t.Id), New XAttribute("T", CInt(t.Type)), New XAttribute("N", t.Name))
   ' dir is concatenated directly, so it must end with a path separator.
-  Dim T_dir As String = dir + "T\"
+  Dim T_dir As String = dir + "T" & IO.Path.DirectorySeparatorChar
   If Not IO.Directory.Exists(T_dir) Then IO.Directory.CreateDirectory(T_dir)
   Dim formatter As IFormatter = New Runtime.Serialization.Formatters.Binary.BinaryFormatter
   Dim s As Stream = New FileStream(T_dir + t.Id, FileMode.Create, FileAccess.Write, FileShare.None)
@@ -79,7 +79,7 @@ Public Module PublishDevs
     xf.Add(New XAttribute("R", fx.RCD_IDn))
    End If
    xm.Add(xf)
-   Dim F_dir As String = dir + "F\"
+   Dim F_dir As String = dir + "F" & IO.Path.DirectorySeparatorChar
    'deserialize the discrimination settings
    If x1.Element("Discriminations") IsNot Nothing AndAlso x1.Element("Discriminations").HasElements Then
     Dim dic As New Dictionary(Of String, DTD)
@@ -243,9 +243,9 @@ Public Module PublishDevs
    Next
    ' When nothing changed, the index file and GlobalData are left untouched.
    If mans_changed = 0 Then Return True
-   If Not IO.Directory.Exists(DD_dir + "T\") Then IO.Directory.CreateDirectory(DD_dir + "T\")
-   If Not IO.Directory.Exists(DD_dir + "F\") Then IO.Directory.CreateDirectory(DD_dir + "F\")
-   If Not IO.Directory.Exists(DD_dir + "D\") Then IO.Directory.CreateDirectory(DD_dir + "D\")
+   IO.Directory.CreateDirectory(DD_dir + "T")
+   IO.Directory.CreateDirectory(DD_dir + "F")
+   IO.Directory.CreateDirectory(DD_dir + "D")
 
    Dim mans As New List(Of XElement)
    ' At least two slots are used, even on a single processor.
@@ -269,7 +269,7 @@ Public Module PublishDevs
        Dim xm As XElement = New XElement("M", New XAttribute("N", m.Name), New XAttribute("V", m.Version), New XAttribute("DC", m.DC), New XAttribute("HV", m.HV))
        mans.Add(xm)
        'serialize the manufactures
-       Dim M_dir As String = dir + "M\"
+       Dim M_dir As String = dir + "M" & IO.Path.DirectorySeparatorChar
        If Not IO.Directory.Exists(M_dir) Then IO.Directory.CreateDirectory(M_dir)
        Dim s As Stream = New FileStream(M_dir + m.Name, FileMode.Create, FileAccess.Write, FileShare.None)
        formatter.Serialize(s, m)

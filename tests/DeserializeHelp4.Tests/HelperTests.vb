@@ -83,15 +83,8 @@ Public Class HelperTests
 
     <Fact>
     Public Sub Project_IsCopiedAndARepairedCopyWritten()
-        ProgramData.PrepareFrames()
-        ProgramData.PrepareCircuitType()
-        ' The symbol library the installer ships (plain blocks here): the helper's drawing takes its
-        ' blocks, each with a filled rectangle beneath, and it is the symbol document handed to the helper.
-        If Not IO.File.Exists(Library._symbols_library) Then
-            Dim c As New MiviTro.Professional.Components.vdDocumentComponent()
-            ProgramData.AddPlainSymbols(c.Document)
-            c.Document.SaveAs(Library._symbols_library)
-        End If
+        ProgramData.PrepareCable()
+        ' The shipped symbol library is the symbol document handed to the helper.
         Dim file = Path.Combine(_dir, "project.eom")
         Ui.Run(
             Sub()

@@ -3,54 +3,18 @@ Imports Xunit
 
 ''' <summary>The project window's circuit operations: motor starter, spare ways, diversity, change phase, floating boards and loads, street lighting and unknown networks, paste special, cut and delete of a tree multi-selection.</summary>
 Public Class CircuitOperationTests
-    Implements IDisposable
-
-    Private ReadOnly _fixtureTypes As String
-
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
-        _fixtureTypes = WriteKindZeroTypes()
+        ProgramData.PrepareCable()
     End Sub
-
-    ''' <summary>The fixture's circuit types back for the other classes' tests.</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        IO.File.WriteAllText(GlobalData.FileFinalCircuitTypes, _fixtureTypes)
-        GlobalData.ReloadFinalCircuitTypes()
-    End Sub
-
-    ''' <summary>
-    ''' The installer's circuit types hold kind "0" for both phase counts: the three-phase motor a
-    ''' motor starter's circuit takes, and the single-phase lighting kind a circuit changed to one
-    ''' phase falls back to. Each test adds the two beside the fixture's types, which it returns. Values
-    ''' made up. Apart from the constructor: Mono may load the program's data when it compiles a method
-    ''' that names it, before the test data is in place (see ProgramData).
-    ''' </summary>
-    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
-    Private Shared Function WriteKindZeroTypes() As String
-        Dim fixture = IO.File.ReadAllText(GlobalData.FileFinalCircuitTypes)
-        Dim file = XElement.Load(GlobalData.FileFinalCircuitTypes)
-        Dim motor As New Data.FinalCircuits.FinalCircuitType(3) With {.ID = "0", .DescriptionEn = "Motor 3Ph", .Watt = 3000, .PF = 0.85,
-            .DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Motors}
-        Dim lighting As New Data.FinalCircuits.FinalCircuitType(1) With {.ID = "0", .DescriptionEn = "Lighting", .Watt = 500, .PF = 0.9,
-            .DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting}
-        file.Add(motor.XElement, lighting.XElement)
-        file.Save(GlobalData.FileFinalCircuitTypes)
-        GlobalData.ReloadFinalCircuitTypes()
-        Return fixture
-    End Function
 
     ''' <summary>
     ''' A network whose recalculation has run, registered again as a licensed program stays (see
-    ''' EditingTests), with plain figures under the kind "0" symbols the plain library lacks.
+    ''' EditingTests).
     ''' </summary>
     Private Shared Function Calculated(texts As List(Of String)) As Network
         Dim net = BuildNetwork(texts)
         Functions.stateVars("IsReg") = True
-        AddSymbol(net.Project._schematics_control.ActiveDoc, "Motor")
-        AddSymbol(net.Project._schematics_control.ActiveDoc, "Lamp")
         Return net
     End Function
 
@@ -94,15 +58,6 @@ Public Class CircuitOperationTests
 
     Private Shared Sub Choose(project As Global.ElectricalOM.main, handler As String, item As String, texts As List(Of String), Optional button As String = "OK")
         texts.AddRange(Pressing(Of Form)(Sub() Invoke(project, handler, Member(project, item), EventArgs.Empty), button, Nothing))
-    End Sub
-
-    ''' <summary>A plain figure under the name of an installed symbol the plain library lacks (the motor's, the lamp's).</summary>
-    Private Shared Sub AddSymbol(doc As MiviTro.Professional.vdObjects.vdDocument, name As String)
-        If doc.Blocks.FindName(name) IsNot Nothing Then Return
-        Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, name)
-        b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-        doc.Blocks.AddItem(b)
-        b.Update()
     End Sub
 
     ''' <summary>A three-phase motor starter under the supply: a starter board with its three-phase motor circuit.</summary>
@@ -296,8 +251,8 @@ Public Class CircuitOperationTests
                 Click(project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
                 Dim other = Assert.IsType(Of element)(board.Nodes(2))
                 net.SinglePhase.cable = 5
-                net.SinglePhase._PDSCId = "TESTMCBC20"
-                Assert.NotEqual("TESTMCBC20", other._PDSCId)
+                net.SinglePhase._PDSCId = "GENMCBC20"
+                Assert.NotEqual("GENMCBC20", other._PDSCId)
 
                 project.TreeView1.SelectedNode = net.SinglePhase
                 Click(project, "CopyToolStripMenuItem_Click", "CopyToolStripMenuItem", texts)
@@ -309,7 +264,7 @@ Public Class CircuitOperationTests
                         CType(Member(d, "OK_Button"), Button).PerformClick()
                     End Sub))
                 Assert.False(Failed(texts), String.Join(vbLf, texts))
-                Assert.Equal("TESTMCBC20", other._PDSCId)
+                Assert.Equal("GENMCBC20", other._PDSCId)
                 Assert.Equal(0, other.cable)
             End Sub)
     End Sub

@@ -6,9 +6,7 @@ Public Class ConverterJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Sub NoErrors(texts As List(Of String))
@@ -235,8 +233,6 @@ Public Class ConverterJobTests
                 Dim texts As New List(Of String)
                 Dim project As Global.ElectricalOM.main = Nothing
                 texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
-                AddPlainSymbols(project._schematics_control.ActiveDoc)
-                AddPlainSymbols(Functions._ActiveDoc())
                 Click(project, "SPNToolStripMenuItem1_Click", "DCSourceToolStripMenuItem", texts)
                 Functions.stateVars("IsReg") = True
                 Dim source = CType(project.TreeView1.Nodes(0), supply)

@@ -6,9 +6,7 @@ Public Class DisconnectJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>The named item of the tree's right-click menu as a right click on the node prepares it; it must be enabled.</summary>
@@ -32,7 +30,6 @@ Public Class DisconnectJobTests
                 Dim net = BuildNetwork(texts)
                 Functions.stateVars("IsReg") = True
                 Dim project = net.Project
-                AddSwitchSymbols(project._schematics_control.ActiveDoc)
                 Dim board = CType(net.SinglePhase.Parent, db)
                 project.TreeView1.SelectedNode = board
                 Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)

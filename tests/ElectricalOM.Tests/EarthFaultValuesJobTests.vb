@@ -10,9 +10,7 @@ Public Class EarthFaultValuesJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>The calculations report's row of the circuit and its labels row.</summary>
@@ -39,11 +37,11 @@ Public Class EarthFaultValuesJobTests
     End Function
 
     ''' <summary>
-    ''' The time the published 6 A type C curve (PublishDeviceLibrary's maximum curve) gives at a
+    ''' The time the shipped 6 A type C MCB's maximum curve gives at a
     ''' current in its thermal range: a straight line in log-log between the points around it.
     ''' </summary>
     Private Shared Function CurveTime(amps As Double) As Double
-        Dim pts = {New Double() {1.45 * 6, 3600}, New Double() {2 * 6, 300}, New Double() {3 * 6, 60}, New Double() {5 * 6, 20}, New Double() {9.99 * 6, 5}}
+        Dim pts = {New Double() {8.7, 3600}, New Double() {15.3, 60}, New Double() {21.0, 31.849}, New Double() {59.94, 3.9093}}
         Dim i = Enumerable.Range(0, pts.Length - 1).Single(Function(n) pts(n)(0) <= amps AndAlso amps < pts(n + 1)(0))
         Dim a = Math.Log10(pts(i + 1)(1) / pts(i)(1)) / Math.Log10(pts(i + 1)(0) / pts(i)(0))
         Return pts(i)(1) * (amps / pts(i)(0)) ^ a

@@ -6,9 +6,7 @@ Public Class EditingTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>
@@ -93,8 +91,6 @@ Public Class EditingTests
                 Dim texts As New List(Of String)
                 Dim project As Global.ElectricalOM.main = Nothing
                 texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
-                AddPlainSymbols(project._schematics_control.ActiveDoc)
-                AddPlainSymbols(Functions._ActiveDoc())
                 Click(project, "SPNToolStripMenuItem1_Click", "Menu_DCSourceBatteryToolStripMenuItem", texts)
                 Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
 
@@ -297,15 +293,6 @@ Public Class EditingTests
             End Sub)
     End Sub
 
-    ''' <summary>A plain figure under the name of an installed symbol the plain library lacks (the PFC symbol of kind 999).</summary>
-    Private Shared Sub AddSymbol(doc As MiviTro.Professional.vdObjects.vdDocument, name As String)
-        If doc.Blocks.FindName(name) IsNot Nothing Then Return
-        Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, name)
-        b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-        doc.Blocks.AddItem(b)
-        b.Update()
-    End Sub
-
     ''' <summary>PF correction on a three-phase board: a three-phase PFC circuit takes the first free L1 way (the third way: the single-phase circuit holds the second's L1) and its two followers, with its figure.</summary>
     <Fact>
     Public Sub PfCorrectionTakesThreeFreeWaysOfTheBoard()
@@ -315,7 +302,6 @@ Public Class EditingTests
                 Dim net = Calculated(texts)
                 Dim project = net.Project
                 Dim board = CType(net.SinglePhase.Parent, db)
-                AddSymbol(project._schematics_control.ActiveDoc, "PFC")
                 project.TreeView1.SelectedNode = board
                 Click(project, "ΠυκνωτήςToolStripMenuItem_Click", "PFCorrectionToolStripMenuItem", texts)
                 Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))

@@ -10,9 +10,7 @@ Public Class EnergySelectivityJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Sub SetDevice(el As element, id As String)

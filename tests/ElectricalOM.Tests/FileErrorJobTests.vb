@@ -6,7 +6,7 @@ Public Class FileErrorJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Sub NoErrors(texts As List(Of String))

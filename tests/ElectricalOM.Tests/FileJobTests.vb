@@ -6,7 +6,7 @@ Public Class FileJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     <Fact>
@@ -150,7 +150,6 @@ Public Class FileJobTests
     Public Sub SupplySavedAsTemplateIsReadBackByItsInsertItem()
         Ui.Run(
             Sub()
-                PublishDeviceLibrary()
                 Dim texts As New List(Of String)
                 Dim project As Global.ElectricalOM.main = Nothing
                 texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))

@@ -128,81 +128,10 @@ Friend Module Registered
 
     ''' <summary>A three-phase supply, inserted from its menu item.</summary>
     Function InsertSupply(project As Global.ElectricalOM.main) As supply
-        AddPlainSymbols(project._schematics_control.ActiveDoc)
-        AddPlainSymbols(Functions._ActiveDoc())
         project.TPNToolStripMenuItem1_Click(Member(project, "TPNToolStripMenuItem1"), EventArgs.Empty)
         Application.DoEvents()
         Return CType(project.TreeView1.Nodes(0), supply)
     End Function
-
-    Private _published As Boolean
-
-    ''' <summary>
-    ''' The installer's protective-device library is not here: the tests publish a small one into the
-    ''' data folder as the device editor publishes it (PublishDevs.jv: index "_g", manufacturer, type
-    ''' and family files), once a run. A generic family of type C MCBs: the 6 A device carries the id
-    ''' every new board and circuit names, the 63 A and 50 A ones the ids of a new supply's incomer and
-    ''' HV devices, and a single-phase manufacturer the 10 A one a single-phase supply names; a 32 A
-    ''' 30 mA RCCB (an extension board's incomer) and a 32 A SPD carry the ids those inserts name.
-    ''' Values made up, plausible for 10 kA type C MCBs.
-    ''' </summary>
-    Sub PublishDeviceLibrary()
-        If _published Then Return
-        Dim device = Function(id As String, rating As Double)
-                         Dim pts = Function(name As String, mult As Double(,)) New XElement(name,
-                             Enumerable.Range(0, mult.GetLength(0)).Select(Function(i) New XElement("P", New XAttribute("x", mult(i, 0) * rating), New XAttribute("y", mult(i, 1)))))
-                         Return New XElement("D", New XAttribute("Id", id), New XAttribute("Rating", rating),
-                             New XElement("BCs", New XElement("BC", New XAttribute("V", 415), New XAttribute("Icu", 10), New XAttribute("Ics", 7.5)),
-                                                 New XElement("BC", New XAttribute("V", 240), New XAttribute("Icu", 10), New XAttribute("Ics", 7.5))),
-                             pts("CurveMax", {{1.45, 3600}, {2, 300}, {3, 60}, {5, 20}, {9.99, 5}, {10, 0.01}}),
-                             pts("CurveMin", {{1.13, 3600}, {1.5, 600}, {2.5, 60}, {4.99, 10}, {5, 0.01}}))
-                     End Function
-        Dim ids = Function(r As Double) If(r = 6, "D974045FD52292B4A1FDA04", If(r = 63, "1064A95020BEB1DF6B2928EE", If(r = 50, "A2378589A4349686A2726ADF", "TESTMCBC" & r)))
-        Dim family = New XElement("F", New XAttribute("Id", "TESTMCBC"), New XAttribute("Name", "MCB Type C"), New XAttribute("Compliance", "EN 60898"),
-                                  New XAttribute("TrippingType", 0), New XAttribute("MCBCurveType", "C"),
-                                  New XElement("Devices", {6.0, 10, 16, 20, 25, 32, 40, 50, 63}.Select(Function(r) device(ids(r), r))))
-        Dim catalogue = New XElement("Manufactures",
-                            New XElement("M", New XAttribute("Name", "Generic"), New XAttribute("Version", 1),
-                                New XElement("T", New XAttribute("Id", "TESTMCB"), New XAttribute("Name", "MCB"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.MCB)), family),
-                                New XElement("T", New XAttribute("Id", "TESTRCCB"), New XAttribute("Name", "RCCB"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.RCCB)),
-                                    New XElement("F", New XAttribute("Id", "TESTRCCB30"), New XAttribute("Name", "RCCB 30mA Instant"), New XAttribute("Compliance", "EN 61008"),
-                                        New XAttribute("TrippingType", 0), New XAttribute("MCBCurveType", "C"), New XAttribute("RCD_IDn", 30),
-                                        New XElement("Devices", device("ECAD3FECE84C455621CB6AC7", 32)))),
-                                New XElement("T", New XAttribute("Id", "TESTSPD"), New XAttribute("Name", "SPD"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.Generic)),
-                                    New XElement("F", New XAttribute("Id", "TESTSPD2"), New XAttribute("Name", "SPD Type 2"), New XAttribute("Compliance", "EN 61643-11"),
-                                        New XAttribute("TrippingType", 0), New XAttribute("MCBCurveType", "C"),
-                                        New XElement("Devices", device("BC40D7A6C18FFDDFAF07902E", 32))))),
-                            New XElement("M", New XAttribute("Name", "Generic single-phase"), New XAttribute("Version", 1),
-                                New XElement("T", New XAttribute("Id", "TESTMCB1P"), New XAttribute("Name", "MCB"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.MCB)),
-                                    New XElement("F", New XAttribute("Id", "TESTMCBC1P"), New XAttribute("Name", "MCB Type C"), New XAttribute("Compliance", "EN 60898"),
-                                        New XAttribute("TrippingType", 0), New XAttribute("MCBCurveType", "C"),
-                                        New XElement("Devices", device("8B3EEF735B448BF07A7F48B4", 10))))))
-        Dim source = IO.Path.Combine(IO.Path.GetTempPath(), "eom-devices-" & Guid.NewGuid().ToString("N") & ".xml")
-        catalogue.Save(source)
-        Xunit.Assert.True(PublishDevs.jv({source, "_g"}))
-        IO.File.Delete(source)
-        ' The device index is read once a process, at the first main window: read again, as at a start after the install.
-        Dim selector = Electrical2OMeditionPDFunctions._PotectiveDeviceSelector
-        Ui.SetMember(selector, "_isInit", False)
-        selector.Init()
-        _published = True
-    End Sub
-
-    Private _types As Boolean
-
-    ''' <summary>
-    ''' The installer's final-circuit types are not here either: the tests write the two the insert
-    ''' items name by default (kind 7, a three-phase load; kind 25, a single-phase "other" load) into
-    ''' the circuit types file and have the program read it again, once a run.
-    ''' </summary>
-    Sub WriteCircuitTypes()
-        If _types Then Return
-        Dim three As New Data.FinalCircuits.FinalCircuitType(3) With {.ID = "7", .DescriptionEn = "Three-phase load", .Watt = 10000, .PF = 0.9}
-        Dim one As New Data.FinalCircuits.FinalCircuitType(1) With {.ID = "25", .DescriptionEn = "Other load", .Watt = 2000, .PF = 0.95}
-        Call New XElement("FinalCircuitTypes", three.XElement, one.XElement).Save(GlobalData.FileFinalCircuitTypes)
-        GlobalData.ReloadFinalCircuitTypes()
-        _types = True
-    End Sub
 
     ''' <summary>Calls the handler the menu item is joined to, as its click does; an error it lets out is noted.</summary>
     Sub Click(project As Global.ElectricalOM.main, handler As String, item As String, texts As List(Of String))
@@ -233,17 +162,6 @@ Friend Module Registered
         net.SinglePhase = CType(board.Nodes(1), element)
         Return net
     End Function
-
-    ''' <summary>Plain blocks for the switch symbols a board's supply switches insert (the program's symbol file, which the installer ships, has them).</summary>
-    Sub AddSwitchSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
-        For Each n In {"switch_open_", "switch_close_"}
-            If doc.Blocks.FindName(n) IsNot Nothing Then Continue For
-            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
-            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-            doc.Blocks.AddItem(b)
-            b.Update()
-        Next
-    End Sub
 
 End Module
 

@@ -6,9 +6,7 @@ Public Class HangJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Sub NoErrors(texts As List(Of String))
@@ -32,7 +30,6 @@ Public Class HangJobTests
     Friend Shared Function FedFromTheBoard(texts As List(Of String), ByRef board As db, ByRef second As db) As Network
         Dim net = BuildNetwork(texts)
         Dim project = net.Project
-        AddSwitchSymbols(project._schematics_control.ActiveDoc)
         Dim main = CType(net.ThreePhase.Parent, db)
         texts.AddRange(ClickOn(project, main, "SB3PhNToolStripMenuItem"))
         board = main.Nodes.OfType(Of db)().Single(Function(d) d.isSwitchboard)

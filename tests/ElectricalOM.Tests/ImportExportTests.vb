@@ -6,9 +6,7 @@ Public Class ImportExportTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>
@@ -83,14 +81,7 @@ Public Class ImportExportTests
                 Invoke(import, "EncryptOrDecryptFile", plain, file, Invoke(import, "CreateKey", "12345"), Invoke(import, "CreateIV", "12345"), encrypt)
                 Assert.NotEqual(IO.File.ReadAllBytes(plain).Take(12), IO.File.ReadAllBytes(file).Take(12))
 
-                ' The symbols the installer ships are not here: the new project's drawing gets plain ones as it opens.
-                Dim plainSymbols As EventHandler = Sub(s, e)
-                                                       Dim m = TryCast(window.ActiveMdiChild, Global.ElectricalOM.main)
-                                                       If m IsNot Nothing Then AddPlainSymbols(m._schematics_control.ActiveDoc)
-                                                   End Sub
-                AddHandler window.MdiChildActivate, plainSymbols
                 texts.AddRange(Answer(Click(window, "ELECTRICAL2OMEditionProjectToolStripMenuItem"), Function(f) ChooseFile(f, file)))
-                RemoveHandler window.MdiChildActivate, plainSymbols
                 Assert.False(Failed(texts), String.Join(vbLf, texts))
                 Assert.Contains("Message: Successful import of ELECTRICAL2 OM edition file. Please save the project.", texts)
                 Dim imported = window.MdiChildren.OfType(Of Global.ElectricalOM.main)().Single(Function(m) CStr(Member(m, "PROJECT_NAME")) = "Old house")

@@ -6,9 +6,7 @@ Public Class ImportJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>
@@ -63,8 +61,6 @@ Public Class ImportJobTests
                 Dim texts As New List(Of String)
                 Dim project As Global.ElectricalOM.main = Nothing
                 texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
-                AddPlainSymbols(project._schematics_control.ActiveDoc)
-                AddPlainSymbols(Functions._ActiveDoc())
                 Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
                 Dim job = <Export>
                               <Client><ClientID>C1</ClientID><CompanyName>Test Client</CompanyName></Client>
@@ -132,7 +128,6 @@ Public Class ImportJobTests
                     texts.AddRange(Answering(Of Form)(Sub() Invoke(window, "ShowNewForm", Member(window, "NewFileToolStripMenuItem"), EventArgs.Empty), Nothing))
                     Dim project = window.MdiChildren.OfType(Of Global.ElectricalOM.main)().Single(Function(m) m IsNot net.Project)
                     Assert.Same(project, window.ActiveMain)
-                    AddPlainSymbols(project._schematics_control.ActiveDoc)
                     texts.AddRange(Answer(Sub() Invoke(window, "MobileEOMToolStripMenuItem_Click", Member(window, "MobileEOMToolStripMenuItem"), EventArgs.Empty), Function(f) ChooseFile(f, file)))
                     Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("Error") OrElse t.StartsWith("Message: Error")), String.Join(vbLf, texts))
 

@@ -6,9 +6,7 @@ Public Class LayoutJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Sub NoErrors(texts As List(Of String))

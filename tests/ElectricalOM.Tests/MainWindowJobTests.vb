@@ -6,9 +6,7 @@ Public Class MainWindowJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        Registered.WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>The main window's menu item clicked: its handler called as the click reaches it; the boxes' texts.</summary>

@@ -6,8 +6,7 @@ Public Class ModuleTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>

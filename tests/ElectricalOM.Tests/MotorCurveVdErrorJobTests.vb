@@ -7,39 +7,10 @@ Imports Xunit
 ''' over the circuit's limit, which the circuit details' voltage drop grid marks red.
 ''' </summary>
 Public Class MotorCurveVdErrorJobTests
-    Implements IDisposable
-
-    Private ReadOnly _fixtureTypes As String
-
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
-        _fixtureTypes = WriteMotorType()
+        ProgramData.PrepareCable()
     End Sub
-
-    ''' <summary>The fixture's circuit types back for the other classes' tests.</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        IO.File.WriteAllText(GlobalData.FileFinalCircuitTypes, _fixtureTypes)
-        GlobalData.ReloadFinalCircuitTypes()
-    End Sub
-
-    ''' <summary>
-    ''' The installer's circuit types hold a three-phase motor (kind "0"); the tests add it beside
-    ''' the fixture's types, which it returns. Values made up.
-    ''' </summary>
-    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
-    Private Shared Function WriteMotorType() As String
-        Dim fixture = IO.File.ReadAllText(GlobalData.FileFinalCircuitTypes)
-        Dim file = XElement.Load(GlobalData.FileFinalCircuitTypes)
-        Dim motor As New Data.FinalCircuits.FinalCircuitType(3) With {.ID = "0", .DescriptionEn = "Motor 3Ph", .Watt = 3000, .PF = 0.85,
-            .DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Motors}
-        file.Add(motor.XElement)
-        file.Save(GlobalData.FileFinalCircuitTypes)
-        GlobalData.ReloadFinalCircuitTypes()
-        Return fixture
-    End Function
 
     Private Shared Sub Recalculate(net As Network, texts As List(Of String))
         texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
@@ -69,13 +40,6 @@ Public Class MotorCurveVdErrorJobTests
             Sub()
                 Dim texts As New List(Of String)
                 Dim net = BuildNetwork(texts)
-                Dim doc = net.Project._schematics_control.ActiveDoc
-                If doc.Blocks.FindName("Motor") Is Nothing Then
-                    Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, "Motor")
-                    b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-                    doc.Blocks.AddItem(b)
-                    b.Update()
-                End If
                 Dim motor = net.ThreePhase
                 motor.kind = "0"
                 motor.MotorStartingCurrentM = 6

@@ -7,41 +7,10 @@ Imports Xunit
 ''' and a battery storage's voltage rise along its circuit against the supply's rise limit.
 ''' </summary>
 Public Class MotorSourceCalcJobTests
-    Implements IDisposable
-
-    Private ReadOnly _fixtureTypes As String
-
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
-        _fixtureTypes = WriteMotorAndBatteryTypes()
+        ProgramData.PrepareCable()
     End Sub
-
-    ''' <summary>The fixture's circuit types back for the other classes' tests.</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        IO.File.WriteAllText(GlobalData.FileFinalCircuitTypes, _fixtureTypes)
-        GlobalData.ReloadFinalCircuitTypes()
-    End Sub
-
-    ''' <summary>
-    ''' The installer's circuit types hold a three-phase motor (kind "0") and battery storage (one
-    ''' of the ids the program takes for it); the tests add the two beside the fixture's types, which
-    ''' it returns. Values made up. Apart from the constructor, as CircuitOperationTests does.
-    ''' </summary>
-    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
-    Private Shared Function WriteMotorAndBatteryTypes() As String
-        Dim fixture = IO.File.ReadAllText(GlobalData.FileFinalCircuitTypes)
-        Dim file = XElement.Load(GlobalData.FileFinalCircuitTypes)
-        Dim motor As New Data.FinalCircuits.FinalCircuitType(3) With {.ID = "0", .DescriptionEn = "Motor 3Ph", .Watt = 3000, .PF = 0.85,
-            .DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Motors}
-        Dim battery As New Data.FinalCircuits.FinalCircuitType(3) With {.ID = "2F10E9758D5DCF174C62A9CE", .DescriptionEn = "Battery storage", .Watt = 5000, .PF = 1}
-        file.Add(motor.XElement, battery.XElement)
-        file.Save(GlobalData.FileFinalCircuitTypes)
-        GlobalData.ReloadFinalCircuitTypes()
-        Return fixture
-    End Function
 
     ''' <summary>
     ''' The fixtures' network with its three-phase circuit made the given kind, on 60 m of a 1.5 mm²
@@ -50,16 +19,9 @@ Public Class MotorSourceCalcJobTests
     Private Shared Function Network(kind As String, rating As Double, texts As List(Of String)) As Network
         Dim net = BuildNetwork(texts)
         Dim project = net.Project
-        Dim doc = project._schematics_control.ActiveDoc
-        If doc.Blocks.FindName("Motor") Is Nothing Then
-            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, "Motor")
-            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-            doc.Blocks.AddItem(b)
-            b.Update()
-        End If
         Dim circuit = net.ThreePhase
         circuit.kind = kind
-        circuit.PDSCID = If(rating = 6, "D974045FD52292B4A1FDA04", If(rating = 63, "1064A95020BEB1DF6B2928EE", "TESTMCBC" & rating))
+        circuit.PDSCID = If(rating = 6, "D974045FD52292B4A1FDA04", If(rating = 63, "1064A95020BEB1DF6B2928EE", "GENMCBC" & rating))
         circuit.Inn = circuit.DeviceInSC.Rating
         circuit.ResetTimeAmperesCurve()
         circuit.cable_code = "FG7R/S/Cu"

@@ -6,9 +6,7 @@ Public Class NetworkTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>A board from its menu item under the supply, then a three-phase and a single-phase final circuit under it.</summary>

@@ -6,8 +6,7 @@ Public Class OptionsTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Sub OpenOptions(project As Global.ElectricalOM.main)

@@ -6,9 +6,7 @@ Public Class ParallelIscTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Sub NoErrors(texts As List(Of String))
@@ -84,7 +82,6 @@ Public Class ParallelIscTests
                 texts.AddRange(Answering(Of Form)(Sub() net.Project = OpenProject(), Nothing))
                 texts.AddRange(Answering(Of Form)(Sub() net.Supply = InsertSupply(net.Project), Nothing))
                 Dim project = net.Project
-                AddSwitchSymbols(project._schematics_control.ActiveDoc)
                 project.TreeView1.SelectedNode = net.Supply
                 Click(project, "SB3PhNToolStripMenuItem_Click", "SB3PhNToolStripMenuItem", texts)
                 Dim board = CType(net.Supply.Nodes(0), db)

@@ -11,9 +11,7 @@ Public Class PhaseFaultValuesJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Sub Recalculate(net As Network, texts As List(Of String))

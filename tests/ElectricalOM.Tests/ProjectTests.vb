@@ -6,7 +6,7 @@ Public Class ProjectTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     <Fact>

@@ -7,8 +7,7 @@ Public Class ReportTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
+        ProgramData.PrepareCable()
     End Sub
 
     <Fact>

@@ -7,9 +7,7 @@ Public Class SchematicJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Function AllControls(c As Control) As List(Of Control)

@@ -6,9 +6,7 @@ Public Class SchematicTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>A drafting page from the page bar's insert button, then renamed from its rename button.</summary>

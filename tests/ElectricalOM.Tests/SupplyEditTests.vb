@@ -6,12 +6,11 @@ Public Class SupplyEditTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>A project window with a three-phase supply, the device library its incomer names published.</summary>
     Private Shared Function ProjectWithSupply(texts As List(Of String)) As Global.ElectricalOM.main
-        PublishDeviceLibrary()
         Dim project As Global.ElectricalOM.main = Nothing
         texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
         texts.AddRange(Answering(Of Form)(Sub() Registered.InsertSupply(project), Nothing))
@@ -115,12 +114,9 @@ Public Class SupplyEditTests
     Public Sub PhaseOfASinglePhaseSupplyIsTheSupplys()
         Ui.Run(
             Sub()
-                PublishDeviceLibrary()
                 Dim texts As New List(Of String)
                 Dim project As Global.ElectricalOM.main = Nothing
                 texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
-                AddPlainSymbols(project._schematics_control.ActiveDoc)
-                AddPlainSymbols(Functions._ActiveDoc())
                 texts.AddRange(Answering(Of Form)(Sub() Invoke(project, "SPNToolStripMenuItem1_Click", Member(project, "SPNToolStripMenuItem1"), EventArgs.Empty), Nothing))
                 Dim supply = CType(project.TreeView1.Nodes(0), supply)
                 Assert.Equal(1, supply.type)

@@ -9,9 +9,7 @@ Public Class TestResultsBoardJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>Joins the UK certificates tab (as the licensed add-on does) and opens a new condition report, with the given boards added by hand, from its list.</summary>

@@ -8,9 +8,7 @@ Public Class TestResultsDesignJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>

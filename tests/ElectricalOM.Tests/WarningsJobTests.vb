@@ -10,9 +10,7 @@ Public Class WarningsJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>Each kind's button, unchecked, hides the rows of its kind and leaves the others; checked again, they are back.</summary>

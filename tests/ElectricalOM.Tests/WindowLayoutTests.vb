@@ -6,7 +6,7 @@ Public Class WindowLayoutTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>The main window, 1200 x 900, with two unchanged projects, the second one active.</summary>

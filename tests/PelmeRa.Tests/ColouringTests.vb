@@ -6,8 +6,7 @@ Imports Xunit
 Public Class ColouringTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        ProgramData.PrepareCircuitType()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>Red pixels of the given place on the page as the engine's own render draws it.</summary>

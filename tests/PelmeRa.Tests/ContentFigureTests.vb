@@ -6,7 +6,7 @@ Imports Xunit
 Public Class ContentFigureTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>

@@ -6,7 +6,7 @@ Imports Xunit
 Public Class ExportTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Function AllControls(c As Control) As List(Of Control)

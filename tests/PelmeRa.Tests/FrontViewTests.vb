@@ -5,51 +5,11 @@ Imports Xunit
 Public Class FrontViewTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        ProgramData.PrepareCircuitType()
-        PrepareMotorType()
-        PublishDeviceLibrary()
+        ProgramData.PrepareCable()
     End Sub
 
-    Private Const MotorKind As String = "T-MOTOR"
-
-    ''' <summary>A custom three-phase circuit type, as <see cref="ProgramData.LightingKind"/> is a single-phase one.</summary>
-    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
-    Private Shared Sub PrepareMotorType()
-        If GlobalData.CustomFinalCircuitTypes.Data("3").ContainsKey(MotorKind) Then Return
-        Dim t As New Data.FinalCircuits.FinalCircuitType With {.ID = MotorKind, .Phase = 3, .DefaultSymbolName = "General"}
-        GlobalData.CustomFinalCircuitTypes.Data("3").Add(MotorKind, t)
-        GlobalData.CustomFinalCircuitTypes.ThreePhaseFinalCircuitTypes.Add(t)
-    End Sub
-
-    Private Shared _published As Boolean
-
-    ''' <summary>
-    ''' The installer's protective-device library is not here: one generic type C MCB (the id every
-    ''' new board and circuit names), published as the device editor publishes it, and the device
-    ''' index read again as at a start after the install. Values made up, plausible for 10 kA MCBs.
-    ''' </summary>
-    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
-    Private Shared Sub PublishDeviceLibrary()
-        If _published Then Return
-        Dim curve = Function(name As String, pts As Double(,)) New XElement(name, Enumerable.Range(0, pts.GetLength(0)).Select(Function(i) New XElement("P", New XAttribute("x", pts(i, 0) * 6), New XAttribute("y", pts(i, 1)))))
-        Dim device = New XElement("D", New XAttribute("Id", "D974045FD52292B4A1FDA04"), New XAttribute("Rating", 6),
-                                  New XElement("BCs", New XElement("BC", New XAttribute("V", 415), New XAttribute("Icu", 10), New XAttribute("Ics", 7.5)),
-                                                      New XElement("BC", New XAttribute("V", 240), New XAttribute("Icu", 10), New XAttribute("Ics", 7.5))),
-                                  curve("CurveMax", {{1.45, 3600}, {2, 300}, {3, 60}, {5, 20}, {9.99, 5}, {10, 0.01}}),
-                                  curve("CurveMin", {{1.13, 3600}, {1.5, 600}, {2.5, 60}, {4.99, 10}, {5, 0.01}}))
-        Dim source = IO.Path.Combine(IO.Path.GetTempPath(), "eom-devices-" & Guid.NewGuid().ToString("N") & ".xml")
-        Call New XElement("Manufactures", New XElement("M", New XAttribute("Name", "Generic"), New XAttribute("Version", 1),
-            New XElement("T", New XAttribute("Id", "TESTMCB"), New XAttribute("Name", "MCB"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.MCB)),
-                New XElement("F", New XAttribute("Id", "TESTMCBC"), New XAttribute("Name", "MCB Type C"), New XAttribute("Compliance", "EN 60898"),
-                             New XAttribute("TrippingType", 0), New XAttribute("MCBCurveType", "C"), New XElement("Devices", device))))).Save(source)
-        Assert.True(PublishDevs.jv({source, "_g"}))
-        IO.File.Delete(source)
-        Dim selector = Electrical2OMeditionPDFunctions._PotectiveDeviceSelector
-        GetType(pdselector2).GetField("_isInit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(selector, False)
-        selector.Init()
-        _published = True
-    End Sub
+    ''' <summary>The shipped three-phase motor type, as <see cref="ProgramData.LightingKind"/> is the single-phase lighting one.</summary>
+    Private Const MotorKind As String = "0"
 
     Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
         Return CType(parent.Controls.Find(name, True).Single(), T)

@@ -65,8 +65,8 @@ Public Class TestMain
     Public Function Open(Optional fromFile As Boolean = False) As RootContainer
         Show()
         _schematics_control.InitializeSchema(Me, Layers, TreeView1, New PropertyGrid, Nothing, fromFile, "")
-        AddPlainSymbols(_schematics_control.ActiveDoc)
-        AddPlainSymbols(Functions._ActiveDoc())
+        ' A new project's drawing takes the data folder's symbol library, as the project window's does.
+        If Not fromFile Then ElectricalOMCommon.Library._initialize_symbols(_schematics_control.ActiveDoc, True, False)
         Application.DoEvents()
         Return _schematics_control._ptr_root
     End Function

@@ -6,8 +6,7 @@ Imports Xunit
 Public Class LayoutTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        ProgramData.PrepareCircuitType()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>Each final circuit of a board gets a way of its own: no two stand on the same place.</summary>

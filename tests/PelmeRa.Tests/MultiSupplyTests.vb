@@ -5,7 +5,7 @@ Imports Xunit
 Public Class MultiSupplyTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>

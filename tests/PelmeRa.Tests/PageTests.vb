@@ -6,7 +6,7 @@ Imports Xunit
 Public Class PageTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>A drafting page is added to the pages box and made active; reordering the box reorders the pages.</summary>

@@ -5,7 +5,7 @@ Imports Xunit
 Public Class PrintTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>As the project window's print button runs it: the command line's print, flagged as a print command.</summary>

@@ -6,7 +6,7 @@ Imports Xunit
 Public Class SaveReadBackTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Function Figure(node As Tree.TreeNode) As vdFigure
@@ -50,7 +50,7 @@ Public Class SaveReadBackTests
                 Dim opened As New TestMain
                 opened.Show()
                 Dim doc = opened._schematics_control.vdfBaseControl.ActiveDocument
-                AddPlainSymbols(doc)
+                ElectricalOMCommon.Library._initialize_symbols(doc, True, False)
                 AddBoardSymbol(doc)
                 ' The symbol library's stand-in for a symbol the drawing no longer finds (the tests' devices use plain ones).
                 Dim missing = CType(doc.Blocks.FindName("General").Clone(doc), vdBlock)

@@ -6,7 +6,7 @@ Imports Xunit
 Public Class SchematicJobTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>

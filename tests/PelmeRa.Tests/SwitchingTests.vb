@@ -5,7 +5,7 @@ Imports Xunit
 Public Class SwitchingTests
     Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>
@@ -19,7 +19,6 @@ Public Class SwitchingTests
             Sub()
                 Dim host As New TestMain
                 Dim root = host.Open()
-                AddSwitchSymbols(root._doc)
                 Dim board As db = Nothing
                 SchematicJobTests.BuildNetwork(root, board)
                 Dim sb = CType(board.ExtendedTag, Primitives.SwitchBoardOM)
@@ -39,16 +38,6 @@ Public Class SwitchingTests
                 root._close_switch_action(sb, CObj(sb).Atoms.Length + 1, False)
                 Assert.Equal(1, sb.ActiveSupplyIndex)
             End Sub)
-    End Sub
-
-    ''' <summary>Plain blocks for the switch symbols the board's supply switches insert (the program's symbol file has them).</summary>
-    Private Shared Sub AddSwitchSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
-        For Each n In {"switch_open_", "switch_close_"}
-            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(doc, n)
-            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(doc, New MiviTro.Geometry.gPoint(-2, -4, 0), 4, 8, 0))
-            doc.Blocks.AddItem(b)
-            b.Update()
-        Next
     End Sub
 
     ''' <summary>The project window's copy of a board node for the board's copy under another supply (its copy_db).</summary>

@@ -1,10 +1,6 @@
-Imports System.Runtime.CompilerServices
-Imports ElectricalOMCommon
-
 ''' <summary>
-''' The data the program finds in its data folder at start, in a data folder of the tests' own.
-''' GlobalData loads the circuit types file when first touched and shows a modal message when it
-''' is missing (the installer ships it), so the tests give it empty lists of circuit and load types.
+''' The program's data folder, in a folder of the tests' own, filled as the README's start fills it: the data
+''' the program ships (ProgramData beside the program) copied in, leaving any file already there.
 ''' Test classes call Prepare from their constructors: Mono may set up a class's shared fields
 ''' when it compiles a method that uses them, before the method runs.
 ''' </summary>
@@ -15,14 +11,13 @@ Partial Friend Module ProgramData
         If _ready Then Return
         Dim cfg = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-tests-" & Guid.NewGuid().ToString("N"))).FullName
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", cfg)
-        WriteCircuitTypes()
+        Dim shipped = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(ProgramData).Assembly.Location), "ProgramData")
+        Dim data = IO.Path.Combine(cfg, "GARVAVIK Ltd", "ElectricalOM")
+        For Each f In IO.Directory.GetFiles(shipped, "*", IO.SearchOption.AllDirectories)
+            Dim target = IO.Path.Combine(data, f.Substring(shipped.Length + 1))
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(target))
+            If Not IO.File.Exists(target) Then IO.File.Copy(f, target)
+        Next
         _ready = True
-    End Sub
-
-    ' Apart from Prepare: Mono may set up the folders' class when it compiles a method using it.
-    <MethodImpl(MethodImplOptions.NoInlining)>
-    Private Sub WriteCircuitTypes()
-        IO.File.WriteAllText(Directories.Dir.FinalCircuitTypes.ToString() & "FinalCircuitTypes.dat", "<FinalCircuitTypes />")
-        IO.File.WriteAllText(Directories.Dir.FinalCircuitTypes.ToString() & "VALVANIXLoadTypes.dat", "<VALVANIXLoadTypes />")
     End Sub
 End Module
