@@ -15,13 +15,11 @@ Public Class LoadTypesEditorTests
     <Fact>
     Public Sub AddedLoadTypeIsSavedToItsFileAndReopens()
         ProgramData.StartHost()
-        ' The editor is opened from a project, and a new single-phase type links to circuit kind 25.
+        ' The editor is opened from a project, and a new single-phase type links to the shipped circuit kind 25.
         Dim main = CType(Functions._GlobalData._MainFormObject, ProgramData.TestMain)
         main.Active = New Object
         Functions._GlobalData.AddProjectData(New ProjectData(Functions._GlobalData))
-        Dim kind As New FinalCircuitType(1) With {.ID = "25", .DescriptionEn = "Socket outlets"}
-        GlobalData.CustomFinalCircuitTypes.SinglePhaseFinalCircuitTypes.Add(kind)
-        GlobalData._spHt = Nothing
+        Dim kind = ProjectData.GetFinalCircuitType("25", 1)
         Try
             Using editor As New VALVANIXLoadTypesEditor
                 editor.Show()
@@ -56,8 +54,6 @@ Public Class LoadTypesEditorTests
                 Assert.Same(kind, FormDriver.Find(Of ComboBox)(editor, "ComboBoxEOMKinds").SelectedItem)
             End Using
         Finally
-            GlobalData.CustomFinalCircuitTypes.SinglePhaseFinalCircuitTypes.Remove(kind)
-            GlobalData._spHt = Nothing
             Functions._GlobalData.ProjectsData.Remove(main.Active)
             main.Active = Nothing
         End Try

@@ -6,6 +6,13 @@ Public Class FrontViewTests
     Sub New()
         ProgramData.Prepare()
         ProgramData.PrepareCable()
+        ReadDeviceIndex()
+    End Sub
+
+    ''' <summary>The shipped device library's index, read as the main program's start reads it.</summary>
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Shared Sub ReadDeviceIndex()
+        Electrical2OMeditionPDFunctions._PotectiveDeviceSelector.Init()
     End Sub
 
     ''' <summary>The shipped three-phase motor type, as <see cref="ProgramData.LightingKind"/> is the single-phase lighting one.</summary>
