@@ -299,8 +299,7 @@ Public Class DetailsTests
                         Sub(f)
                             Dim editor = Member(f, "Editor")
                             Ctl(Of CheckBox)(editor, "CheckBoxAlarm").Checked = True
-                            Dim row = Assert.Single(Ctl(Of DataGridView)(editor, "Grid1Ph").Rows.Cast(Of DataGridViewRow)())
-                            Assert.Equal("Other load", row.Cells("ColumnKind").Value)
+                            Dim row = Ctl(Of DataGridView)(editor, "Grid1Ph").Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("ColumnKind").Value) = "Other load")
                             row.Cells("ColumnPercent").Value = "80 %"
                             f.BeginInvoke(New Action(Sub() Ctl(Of Button)(f, "OK_Button").PerformClick()))
                         End Sub))

@@ -18,7 +18,7 @@ Public Class LibraryDataJobTests
         WriteLibraries()
     End Sub
 
-    ''' <summary>The shipped library's index goes back as it was, so later tests see its manufacturer only.</summary>
+    ''' <summary>The shipped library's index goes back as it was, so later tests see its two manufacturers only.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         IO.File.WriteAllText(IO.Path.Combine(Directories.Dir.ProtectiveDevices.ToString(), "_g"), _index)
         GlobalData.DeviceManufactures.Clear()
@@ -32,8 +32,8 @@ Public Class LibraryDataJobTests
 
     ''' <summary>
     ''' The generic devices of the test library never cascade: a manufacturer of MCBs (63, 40 and
-    ''' 16 A, 50 kA) is published beside it, as the device editor publishes one (the shipped one
-    ''' is named unchanged, so its index entries stay).
+    ''' 16 A, 50 kA) is published beside it, as the device editor publishes one (the two shipped
+    ''' are named unchanged, so their index entries stay).
     ''' </summary>
     Private Shared Sub PublishCascadingDevices()
         Dim device = Function(id As String, rating As Double)
@@ -47,6 +47,7 @@ Public Class LibraryDataJobTests
                      End Function
         Dim catalogue = New XElement("Manufactures",
                             New XElement("M", New XAttribute("Name", "Generic"), New XAttribute("Version", 1)),
+                            New XElement("M", New XAttribute("Name", "Generic single-phase"), New XAttribute("Version", 1)),
                             New XElement("M", New XAttribute("Name", "Cascade Test"), New XAttribute("Version", 1),
                                 New XElement("T", New XAttribute("Id", "CTMCB"), New XAttribute("Name", "MCB"), New XAttribute("Type", CInt(DeviceType.EnumDeviceInType.MCB)),
                                     New XElement("F", New XAttribute("Id", "CTMCBC"), New XAttribute("Name", "MCB Type C"), New XAttribute("Compliance", "EN 60898"),

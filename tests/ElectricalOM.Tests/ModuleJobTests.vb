@@ -49,7 +49,8 @@ Public Class ModuleJobTests
 
     ''' <summary>
     ''' The CAD plan tab joined to a project window with a board (as the licensed add-on joins it):
-    ''' choosing the tab builds the plan designer in it, and its circuit list offers the project's board.
+    ''' choosing the tab builds the plan designer in it, its circuit list offers the project's board and
+    ''' its symbol pane the shipped plan symbols.
     ''' </summary>
     <Fact>
     Public Sub CADPlanTabOpensThePlanWithTheProjectsBoard()
@@ -72,6 +73,14 @@ Public Class ModuleJobTests
                 texts.AddRange(Answering(Of Form)(Sub() Invoke(plan, "RefreshCircuits"), Nothing))
                 Dim boards = Ctl(Of ComboBox)(Member(plan, "scir"), "ComboBoxDBs").Items.Cast(Of Object)().Select(Function(x) x.ToString()).ToList()
                 Assert.Contains(board.Description, boards)
+                ' Its symbol pane lists the shipped plan symbols by category; the one chosen is the one Draw symbol places.
+                Dim symbols = CType(Member(plan, "SymbolsLibraryControl"), SymbolsLibraryControlPlanTAB)
+                Dim lists = CType(Member(symbols, "categories_listview"), Dictionary(Of String, ListView))
+                Assert.Equal({"Luminaire"}, lists("Lights").Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+                Dim tabs = Ctl(Of TabControl)(symbols, "TabControl1")
+                tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(Function(t) t.Text = "Lights")
+                lists("Lights").Items(0).Selected = True
+                Assert.Equal("Luminaire", CStr(symbols.Block.XProperties("Name")))
             End Sub)
     End Sub
 

@@ -281,6 +281,10 @@ Public Class SchematicJobTests
                 Dim project = net.Project
                 Dim kind = Function() CStr(Member(Member(net.ThreePhase, "_tmp_device_symbol_for_propery"), "_kind"))
                 Assert.Equal("MCB", kind())
+                ' The drawn device takes the shipped symbol library's block of that name.
+                Dim block = CType(Member(Member(net.ThreePhase, "_tmp_device_symbol_for_propery"), "_insert"), MiviTro.Professional.vdFigures.vdInsert).Block
+                Assert.Equal("MCB", block.Name)
+                Assert.True(CBool(block.XProperties("_system_")))
                 texts.AddRange(Answering(Of Form)(
                     Sub() Invoke(project, "ToolStripButtonDefaultSymbols_Click", Member(project, "ToolStripButtonDefaultSymbols"), EventArgs.Empty),
                     Sub(f)
