@@ -30,12 +30,14 @@ Partial Public Class main
     End Function
 
     ''' <summary>
-    ''' Reads a project written by SaveProjectToStream. The symbol blocks and images of the saved
-    ''' main schematic (symbolsFile, may be Nothing) are added to this project's drawing first, so
-    ''' the figures of the project find them.
+    ''' Reads a project written by SaveProjectToStream. The symbol library and the symbol blocks and
+    ''' images of the saved main schematic (symbolsFile, may be Nothing) are added to this project's
+    ''' drawing first, so the figures of the project find them.
     ''' </summary>
     Public Function LoadProjectFromStream(ByVal stream As Stream, ByVal symbolsFile As String) As Boolean
         Dim doc As MiviTro.Professional.vdObjects.vdDocument = __schematics_control.vdfBaseControl.ActiveDocument
+        ' The data folder's symbol library, which a saved project does not keep (its system blocks are left out).
+        ElectricalOMCommon.Library._initialize_symbols(doc, True, False)
         If symbolsFile IsNot Nothing AndAlso File.Exists(symbolsFile) Then
             Dim saved As New MiviTro.Professional.Components.vdDocumentComponent
             Try

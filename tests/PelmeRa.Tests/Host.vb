@@ -64,8 +64,8 @@ Public Class TestMain
     ''' <summary>Shows the window and joins the schematic to it, as the project window does when it opens.</summary>
     Public Function Open(Optional fromFile As Boolean = False) As RootContainer
         Show()
-        ' The drawing takes the data folder's symbol library, as the project window's does.
-        ElectricalOMCommon.Library._initialize_symbols(_schematics_control.vdfBaseControl.ActiveDocument, True, False)
+        ' A new project's drawing takes the data folder's symbol library, as the project window's does.
+        If Not fromFile Then ElectricalOMCommon.Library._initialize_symbols(_schematics_control.vdfBaseControl.ActiveDocument, True, False)
         _schematics_control.InitializeSchema(Me, Layers, TreeView1, New PropertyGrid, Nothing, fromFile, "")
         Application.DoEvents()
         Return _schematics_control._ptr_root
