@@ -114,8 +114,8 @@ Partial Public Class main
         UKForms.LoadCertificates()
     End Sub
     Public Sub _Initialize_Schematics_Control()
-        ' A new project's drawing takes the data folder's symbol and frame libraries, as the repair helper's does (an opened one took them as it was read).
-        If Not _from_open_file Then ElectricalOMCommon.Library._initialize_symbols(_schematics_control.vdfBaseControl.ActiveDocument, True, False)
+        ' A new project's drawing (an import's too) takes the data folder's symbol and frame libraries, as the repair helper's does; a read one took them as it was read.
+        If OpenedRoot Is Nothing Then ElectricalOMCommon.Library._initialize_symbols(_schematics_control.vdfBaseControl.ActiveDocument, True, False)
         _schematics_control.InitializeSchema(Me, LayersComboBox, _TreeView1, _
             PropertyGrid, _symbols_library_control, _from_open_file, ElectricalOMCommon.Functions.ReportLicenseLabel(RegulationString(), False))
     End Sub

@@ -65,7 +65,7 @@ Public Class TestMain
     Public Function Open(Optional fromFile As Boolean = False) As RootContainer
         Show()
         ' A new project's drawing takes the data folder's symbol library, as the project window's does.
-        If Not fromFile Then ElectricalOMCommon.Library._initialize_symbols(_schematics_control.vdfBaseControl.ActiveDocument, True, False)
+        If OpenedRoot Is Nothing Then ElectricalOMCommon.Library._initialize_symbols(_schematics_control.vdfBaseControl.ActiveDocument, True, False)
         _schematics_control.InitializeSchema(Me, Layers, TreeView1, New PropertyGrid, Nothing, fromFile, "")
         Application.DoEvents()
         Return _schematics_control._ptr_root
