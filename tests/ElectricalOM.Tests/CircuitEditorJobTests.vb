@@ -11,9 +11,7 @@ Public Class CircuitEditorJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
+        ProgramData.PrepareCable()
     End Sub
 
     ''' <summary>The network with its single-phase circuit (and, with board, the board's feeder) on 1.5 mm² FG7R, calculated.</summary>
@@ -63,7 +61,7 @@ Public Class CircuitEditorJobTests
                 Dim texts As New List(Of String)
                 Dim net = Network(texts)
                 Dim circuit = net.SinglePhase
-                circuit._PDSCId = "TESTMCBC16"
+                circuit._PDSCId = "GENMCBC16"
                 circuit.Inn = 16
                 circuit.s1 = 2.5
                 Recalculate(net, texts)
@@ -96,7 +94,7 @@ Public Class CircuitEditorJobTests
                 editor.NumericUpDown2.Value = 0.85D
                 editor.Button1.PerformClick()
                 Assert.Contains("Design current", circuit.error_message)
-                ChooseDevice(net, editor, "TESTMCBC25", texts)
+                ChooseDevice(net, editor, "GENMCBC25", texts)
                 Assert.True(editor.Button1.Enabled)
                 texts.AddRange(Answering(Of Form)(Sub() editor.Button1.PerformClick(), Nothing))
                 Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
@@ -150,7 +148,7 @@ Public Class CircuitEditorJobTests
                 Dim texts As New List(Of String)
                 Dim net = Network(texts)
                 Dim circuit = net.SinglePhase
-                circuit._PDSCId = "TESTMCBC25"
+                circuit._PDSCId = "GENMCBC25"
                 circuit.Inn = 25
                 Recalculate(net, texts)
                 Assert.Equal(25, circuit.Iz)

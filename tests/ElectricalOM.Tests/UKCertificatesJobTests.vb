@@ -6,7 +6,7 @@ Public Class UKCertificatesJobTests
 
     Public Sub New()
         ProgramData.Prepare()
-        ProgramData.PrepareFrames()
+        ProgramData.PrepareCable()
     End Sub
 
     Private Shared Function EnterTab(project As Global.ElectricalOM.main, texts As List(Of String)) As WelneZo.UKForms
