@@ -329,6 +329,7 @@ Partial Class PlanDesign
         'ToolStripBuildingTools
         '
         Me.ToolStripBuildingTools.Dock = System.Windows.Forms.DockStyle.None
+        Me.ToolStripBuildingTools.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.VerticalStackWithOverflow
         Me.ToolStripBuildingTools.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator13, Me.ToolStripButtonXrefScale, Me.ToolStripSeparator1, Me.ToolStripButtonReloadXreferences, Me.ToolStripButtonXrefLayers, Me.ToolStripSeparator5, Me.ToolStripButtonExport, Me.ToolStripButtonExportSelected, Me.ToolStripSeparator19, Me.ToolStripButtonPrint, Me.ToolStripButtonPrintWindow, Me.ToolStripButtonPrintVDF, Me.ToolStripSeparator2, Me.ToolStripButtonSymbolsSummary, Me.ToolStripButtonItemsReport, Me.ToolStripSeparator23, Me.ToolStripButtonPaletteOptions, Me.ToolStripSeparator11, Me.ToolStripSplitButton1, Me.ToolStripSeparator21, Me.ToolStripButtonImportFromProject, Me.ToolStripSeparator24, Me.ToolStripButtonMultiLineStyle, Me.ToolStripButtonMultiLineStyleImport, Me.ToolStripSeparator26, Me.ToolStripButtonImages})
         Me.ToolStripBuildingTools.Location = New System.Drawing.Point(0, 3)
         Me.ToolStripBuildingTools.Name = "ToolStripBuildingTools"
@@ -547,6 +548,7 @@ Partial Class PlanDesign
         'ToolStripBuildingTools2
         '
         Me.ToolStripBuildingTools2.Dock = System.Windows.Forms.DockStyle.None
+        Me.ToolStripBuildingTools2.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.VerticalStackWithOverflow
         Me.ToolStripBuildingTools2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButtonFont, Me.ToolStripButtonBack})
         Me.ToolStripBuildingTools2.Location = New System.Drawing.Point(0, 659)
         Me.ToolStripBuildingTools2.Name = "ToolStripBuildingTools2"

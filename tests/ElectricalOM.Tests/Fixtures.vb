@@ -99,8 +99,9 @@ Friend Module Registered
     Function OpenMainWindow() As Global.ElectricalOM.mainform
         Functions.stateVars("IsReg") = True
         Functions.stateVars("Power") = "ULTIMATE"
-        Functions.stateVars("LicenseType") = "ULTIMATE"
-        Functions.stateVars("File_LicenseType") = "ULTIMATE"
+        ' The type an ULTIMATE licence with support carries (LicenseManager: Power ULTIMATE, Type FULL_SUPPORT).
+        Functions.stateVars("LicenseType") = "FULL_SUPPORT"
+        Functions.stateVars("File_LicenseType") = "FULL_SUPPORT"
         Functions.stateVars("serialnumber") = "EOM-TEST-0001"
         Functions.stateVars("LisenceClient") = "Test client"
         Functions.stateVars("LisenceStop") = Today.AddYears(1).ToString("yyyy-M-d")

@@ -221,7 +221,8 @@ Public Class ImportExportTests
                         holder = CType(Member(f, "Label4"), Label).Text
                         f.DialogResult = DialogResult.Cancel
                     End Sub))
-                Assert.False(Failed(texts), String.Join(vbLf, texts))
+                ' No box: a licence type the About box doesn't know shows "Error in license!" and ends the program.
+                Assert.Empty(texts)
                 Assert.Equal("Test client", holder)
             End Sub)
     End Sub

@@ -70,4 +70,34 @@ Public Class WindowLayoutTests
             End Sub)
     End Sub
 
+    ' The main window as it opens: its placeholder resources give it 1280 x 800, the menu and the
+    ' toolbars on top, the projects' area the rest between the two vertical toolbars; the CAD plan tab's
+    ' drawing area takes the tab's height beside the plan's panels.
+    <Fact>
+    Public Sub MainWindowOpensWithTheProjectsAreaFillingIt()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim area = window.Controls.OfType(Of MdiClient)().Single().Bounds
+                Dim menu = CType(Member(window, "MenuStrip"), MenuStrip).Bounds
+                Dim what = "window " & window.ClientSize.ToString() & ", menu " & menu.ToString() & ", " & Describe(window, {project})
+                Assert.Equal(New Size(1280, 800), window.ClientSize)
+                Assert.True(menu.Bottom <= area.Top AndAlso menu.Top < 100, what)
+                Assert.True(area.Bottom = window.ClientSize.Height AndAlso area.Width > 1000 AndAlso area.Height > 600, what)
+
+                Dim tab As New TabPage With {.Text = "CAD Plan Design"}
+                SetMember(project, "TabPlan", tab)
+                project.TabControl2.TabPages.Add(tab)
+                Invoke(project, "_plan_licensed", False)
+                texts.AddRange(Answering(Of Form)(Sub() project.TabControl2.SelectedTab = tab, Nothing))
+                Application.DoEvents()
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                Dim drawing = Ctl(Of Control)(tab.Controls(0), "VdFramedControl1")
+                Assert.True(drawing.Height > tab.Height \ 2 AndAlso drawing.Width > tab.Width \ 3, "tab " & tab.Size.ToString() & ", drawing " & drawing.Size.ToString())
+            End Sub)
+    End Sub
+
 End Class
