@@ -111,14 +111,14 @@ Public Class PaletteOptions
             regs.SetValue(PaletteOptionsEnum.OsnapColor, ColorTranslator.ToHtml(VdColorComboOsnap.UserColor.SystemColor), Microsoft.Win32.RegistryValueKind.String)
             regs.SetValue(PaletteOptionsEnum.GridColor, ColorTranslator.ToHtml(VdColorComboGridLine.UserColor.SystemColor), Microsoft.Win32.RegistryValueKind.String)
             regs.SetValue(PaletteOptionsEnum.CursorAxisColor, ColorTranslator.ToHtml(VdColorComboAxis.UserColor.SystemColor), Microsoft.Win32.RegistryValueKind.String)
-            regs.SetValue(PaletteOptionsEnum.HighQuality, CheckHighQuality.Checked, Microsoft.Win32.RegistryValueKind.String)
-            regs.SetValue(PaletteOptionsEnum.AxisSize, NumericCursorSize.Value, Microsoft.Win32.RegistryValueKind.String)
-            regs.SetValue(PaletteOptionsEnum.OsnapSize, NumericObjectSnapSize.Value, Microsoft.Win32.RegistryValueKind.String)
+            regs.SetValue(PaletteOptionsEnum.HighQuality, CheckHighQuality.Checked.ToString(), Microsoft.Win32.RegistryValueKind.String)
+            regs.SetValue(PaletteOptionsEnum.AxisSize, NumericCursorSize.Value.ToString(), Microsoft.Win32.RegistryValueKind.String)
+            regs.SetValue(PaletteOptionsEnum.OsnapSize, NumericObjectSnapSize.Value.ToString(), Microsoft.Win32.RegistryValueKind.String)
             ' The registry holds the scale, not the speed shown in the dialog, e.g. 1.5 is saved
             ' as 1.3.
-            regs.SetValue(PaletteOptionsEnum.ZoomScale, CDec(WheelZoomScale(Convert.ToDouble(NumericZoomSpeed.Value))), Microsoft.Win32.RegistryValueKind.String)
-            regs.SetValue(PaletteOptionsEnum.GridDistance, NumericUpDownGridDistance.Value, Microsoft.Win32.RegistryValueKind.String)
-            regs.SetValue(PaletteOptionsEnum.PickSize, NumericUpDownPickSize.Value, Microsoft.Win32.RegistryValueKind.String)
+            regs.SetValue(PaletteOptionsEnum.ZoomScale, CDec(WheelZoomScale(Convert.ToDouble(NumericZoomSpeed.Value))).ToString(), Microsoft.Win32.RegistryValueKind.String)
+            regs.SetValue(PaletteOptionsEnum.GridDistance, NumericUpDownGridDistance.Value.ToString(), Microsoft.Win32.RegistryValueKind.String)
+            regs.SetValue(PaletteOptionsEnum.PickSize, NumericUpDownPickSize.Value.ToString(), Microsoft.Win32.RegistryValueKind.String)
         Catch ex As Exception
         End Try
     End Sub

@@ -329,4 +329,29 @@ Public Class SchematicJobTests
             End Sub)
     End Sub
 
+    ''' <summary>The palette options keep the sizes given: pick size 5 is what the dialog shows again after OK.</summary>
+    <Fact>
+    Public Sub PaletteOptionsKeepThePickSize()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                Dim open = Sub(answer As Action(Of PaletteOptions)) texts.AddRange(Answering(Of PaletteOptions)(
+                    Sub() Invoke(project, "ToolStripButtonPaletteOptions_Click", Member(project, "ToolStripButtonPaletteOptions"), EventArgs.Empty), answer))
+                open(Sub(f)
+                         Ctl(Of NumericUpDown)(f, "NumericUpDownPickSize").Value = 5
+                         Ctl(Of Button)(f, "OK_Button").PerformClick()
+                     End Sub)
+                Dim shown As Decimal
+                open(Sub(f)
+                         shown = Ctl(Of NumericUpDown)(f, "NumericUpDownPickSize").Value
+                         Ctl(Of Button)(f, "Cancel_Button").PerformClick()
+                     End Sub)
+                NoErrors(texts)
+                Assert.Equal(5D, shown)
+                Assert.Equal(5, project._schematics_control.ActiveDoc.GlobalRenderProperties.PickSize)
+            End Sub)
+    End Sub
+
 End Class
