@@ -168,7 +168,9 @@ Partial Public Class main
                         SkipSelectWarningNode = True
                         DataGridViewErrors.SuspendLayout()
                         row.Selected = True
-                        DataGridViewErrors.CurrentCell = row.Cells(0)
+                        ' A grid that shows no whole row (the warnings panel closed to its toolbar) can't scroll a
+                        ' current cell into view under Mono: the row is selected and becomes current at a later click.
+                        If DataGridViewErrors.DisplayedRowCount(False) > 0 Then DataGridViewErrors.CurrentCell = row.Cells(0)
                         DataGridViewErrors.ResumeLayout()
                         SkipSelectWarningNode = False
                         Exit For

@@ -197,6 +197,31 @@ Public Class WarningsJobTests
     End Sub
 
     ''' <summary>
+    ''' After the calculation, with the warnings panel closed to its toolbar and open again, clicking the
+    ''' tree's circuits selects each one's warning row, without an error.
+    ''' </summary>
+    <Fact>
+    Public Sub TreeClicksSelectTheirWarningRows()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Warned(texts)
+                Dim project = net.Project
+                Dim grid = Ctl(Of DataGridView)(project, "DataGridViewErrors")
+                For Each shown In {False, True}
+                    Ctl(Of ToolStripButton)(project, "ToolStripButtonShowWarnings").Checked = shown
+                    Application.DoEvents()
+                    For Each node In {net.SinglePhase, net.ThreePhase, CType(net.SinglePhase.Parent, TreeNode), net.SinglePhase}
+                        texts.AddRange(Answering(Of Form)(Sub() project.TreeView1.SelectedNode = node, Nothing))
+                    Next
+                    Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+                    Assert.Contains(grid.SelectedRows.Cast(Of DataGridViewRow)(), Function(r) r.Cells(4).Value Is net.SinglePhase)
+                Next
+                Assert.Same(net.SinglePhase, grid.CurrentRow.Cells(4).Value)
+            End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The network of the fixtures with a warning of each kind. The main board takes the library's
     ''' 63 A device; the single-phase circuit the same device (not selective with the board's), a
     ''' 20 kW load (its design current over its device, critical) and 300 m of a 1.5 mm² cable of the
