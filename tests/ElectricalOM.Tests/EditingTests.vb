@@ -439,4 +439,34 @@ Public Class EditingTests
             End Sub)
     End Sub
 
+    ''' <summary>A board saved as a template and pasted on a spare way of a board: the board stands on the way, without an error box.</summary>
+    <Fact>
+    Public Sub BoardTemplatePastesOnAWay()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.ThreePhase.Parent, db)
+                project.TreeView1.SelectedNode = board
+                texts.AddRange(Answering(Of Global.ElectricalOM.RenameTemplateDialog)(
+                    Sub() Invoke(project, "ΑποθήκευσηΣτοιχείουToolStripMenuItem_Click", Member(project, "ΑποθήκευσηΣτοιχείουToolStripMenuItem"), EventArgs.Empty),
+                    Sub(d)
+                        CType(Member(d, "TextBoxEx1"), Control).Text = "Board" & Guid.NewGuid().ToString("N")
+                        CType(Member(d, "OK_Button"), Button).PerformClick()
+                    End Sub))
+                Dim templates = project.TemplatesControl
+                texts.AddRange(Answering(Of Form)(Sub() Invoke(templates, "InsertToolStripMenuItem_Click", Member(templates, "LoadToolStripMenuItem"), EventArgs.Empty), Nothing))
+                IO.File.Delete(Directories.Dir.Templates.ToString() & CStr(CType(Member(templates, "TreeView1"), TreeView).SelectedNode.Tag))
+
+                Dim way = board.Nodes.OfType(Of spare)().First(Function(w) w.Color = Color.Sienna)
+                Dim index = way.Index
+                project.TreeView1.SelectedNode = way
+                Click(project, "PasteToolStripMenuItem_Click", "PasteToolStripMenuItem", texts)
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC") OrElse t.Contains("Error")), String.Join(vbLf, texts))
+                Dim pasted = Assert.IsType(Of db)(board.Nodes(index))
+                Assert.NotNull(pasted.ExtendedTag)
+            End Sub)
+    End Sub
+
 End Class

@@ -36,10 +36,11 @@ Partial Friend Module ProgramData
     ''' <summary>
     ''' The program ships a symbol library the schematic's figures insert by name; none is here, so the
     ''' tests give the document plain blocks (a 4 x 8 frame) under the default symbol names and the
-    ''' "General" name the figures fall back to.
+    ''' "General" name the figures fall back to, and "General_missing", the one a figure read back (a copied
+    ''' board, a template) takes when its own symbol is not in the drawing.
     ''' </summary>
     Friend Sub AddPlainSymbols(doc As MiviTro.Professional.vdObjects.vdDocument)
-        Dim names As New List(Of String) From {"General"}
+        Dim names As New List(Of String) From {"General", "General_missing"}
         names.AddRange([Enum].GetNames(GetType(DefaultSymbols.DefaulSymbolType)))
         For Each v As Integer In [Enum].GetValues(GetType(DefaultSymbols.DefaultSymbolsEnum))
             names.Add(v.ToString())
