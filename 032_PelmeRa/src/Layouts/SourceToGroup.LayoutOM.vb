@@ -176,6 +176,15 @@ Namespace Layouts
             Me.Internal._update_spare_label(DirectCast(_circuit.TreeNode, ElectricalOMCommon.element).getDescriptionForSchematic(False, False), CUInt(_index), FeederSide.One, height)
         End Sub
 
+        ''' <summary>
+        ''' The height of that label (a spare element's "Description size"), 0 when its way shows none.
+        ''' </summary>
+        Public Function getSpareLabelHeight(_circuit As CircuitOM) As Double
+            Dim _index As Integer = Me._index_of(_circuit)
+            If _index = -1 Then Return 0.0
+            Return Me.Internal._get_spare_spd_label_height(CUInt(_index), False)
+        End Function
+
     End Class
 
 End Namespace
