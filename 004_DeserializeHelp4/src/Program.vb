@@ -24,11 +24,22 @@ Module Program
         Console.WriteLine(_result)
     End Sub
 
+    ''' <summary>
+    ''' What the main window's start reads (mainform_Load) and the nodes read here need: the method
+    ''' tables, the cable catalogue and the protective-device index of the data folder.
+    ''' </summary>
+    Private Sub ReadAtStart()
+        ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOM.load_data.load_methods()
+        ElectricalOMCommon.Electrical2OMeditionFunctions.methods_descriptions = ElectricalOM.load_data.load_method_description()
+        ElectricalOMCommon.Electrical2OMeditionFunctions.cables = ElectricalOM.load_data.load_cables()
+        ElectricalOM.InitVariables.ProdectiveDeviceSelector = New ElectricalOMCommon.pdselector2
+        ElectricalOM.InitVariables.ProdectiveDeviceSelector.Init()
+    End Sub
+
     Public Function Load(_file As String, _sfile As String) As Boolean
         Dim _custsybmbols As New List(Of String)
         Dim _result As Boolean = True
-        ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOM.load_data.load_methods()
-        ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOMCommon.Electrical2OMeditionFunctions.methods
+        ReadAtStart()
         Dim fs As FileStream = Nothing
         Dim formatter As New BinaryFormatter
         Try
@@ -134,8 +145,7 @@ Module Program
 
     Public Function LoadTemplate(_file As String) As Boolean
         Dim _result As Boolean = True
-        ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOM.load_data.load_methods()
-        ElectricalOMCommon.Electrical2OMeditionFunctions.methods = ElectricalOMCommon.Electrical2OMeditionFunctions.methods
+        ReadAtStart()
 
         ElectricalOMCommon.GlobalData.SetActiveDoc4()
         ElectricalOMCommon.Library._initialize_symbols(ElectricalOMCommon.Functions._ActiveDoc4, True, False, False)

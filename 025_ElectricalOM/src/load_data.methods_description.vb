@@ -9,7 +9,7 @@ Partial Module load_data
     ''' casting. The outer table and every inner table and array are created on each call, so a
     ''' caller that edits the result changes only its own copy.
     ''' </summary>
-    Friend Function load_method_description() As Hashtable
+    Public Function load_method_description() As Hashtable
         ' One variable is reused for every entry. Each block must begin with "method = New
         ' Hashtable". If that line is dropped, the next methodv.Add stores the previous table
         ' again under a second code, and the first repeated field Add throws

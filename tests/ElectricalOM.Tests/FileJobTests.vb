@@ -188,6 +188,55 @@ Public Class FileJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The repair helper (DeserializeHelp4, as Functions.Deserialize4 and the templates' Insert start it, from
+    ''' the program's folder) reads a project and a board template the program saved: the project stream of the
+    ''' .eom (a zip) with its main schematic, and the template file; a damaged copy of the stream it refuses.
+    ''' </summary>
+    <Fact>
+    Public Sub RepairHelperReadsAProjectAndATemplateTheProgramSaved()
+        PublishDeviceLibrary()
+        WriteCircuitTypes()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Functions.stateVars("IsReg") = True
+                Dim project = net.Project
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim folder = NewFolder()
+                project.FILENAME_PATH = IO.Path.Combine(folder, "Net.eom")
+                texts.AddRange(Answering(Of Form)(Sub() Invoke(window, "SaveToolStripMenuItem_Click", Member(window, "SaveFileToolStripMenuItem"), EventArgs.Empty), Nothing))
+                IO.Compression.ZipFile.ExtractToDirectory(project.FILENAME_PATH, IO.Path.Combine(folder, "eom"))
+                Dim stream = IO.Directory.GetFiles(IO.Path.Combine(folder, "eom"), "*.tmpeom").Single()
+                Dim symbols = IO.Directory.GetFiles(IO.Path.Combine(folder, "eom"), "*.vdml").Single(Function(f) Not IO.Path.GetFileName(f).StartsWith("plan_"))
+                Assert.Equal("success", Functions.Deserialize4(stream, symbols))
+                Assert.True(IO.File.Exists(stream & "fix"))
+                IO.File.WriteAllBytes(IO.Path.Combine(folder, "damaged.tmpeom"), IO.File.ReadAllBytes(stream).Take(3000).ToArray())
+                Assert.NotEqual("success", Functions.Deserialize4(IO.Path.Combine(folder, "damaged.tmpeom"), symbols))
+
+                project.TreeView1.SelectedNode = net.ThreePhase.Parent
+                Dim name = "Board" & Guid.NewGuid().ToString("N")
+                texts.AddRange(Answering(Of Global.ElectricalOM.RenameTemplateDialog)(
+                    Sub() Invoke(project, "ΑποθήκευσηΣτοιχείουToolStripMenuItem_Click", Member(project, "ΑποθήκευσηΣτοιχείουToolStripMenuItem"), EventArgs.Empty),
+                    Sub(d)
+                        CType(Member(d, "TextBoxEx1"), Control).Text = name
+                        CType(Member(d, "OK_Button"), Button).PerformClick()
+                    End Sub))
+                Dim entry = XDocument.Load(Directories.Dir.Templates.ToString() & "index.xml").Root.Elements("Template").Single(Function(t) t.@Name = name)
+                Dim template = Directories.Dir.Templates.ToString() & entry.@File
+                Dim saved = Environment.CurrentDirectory
+                Environment.CurrentDirectory = IO.Path.GetDirectoryName(GetType(Global.ElectricalOM.mainform).Assembly.Location)
+                Try
+                    Assert.Equal("success", Functions.DeserializeTemplate4(template))
+                Finally
+                    Environment.CurrentDirectory = saved
+                    IO.File.Delete(template)
+                End Try
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+            End Sub)
+    End Sub
+
     Private Shared Function NewFolder() As String
         Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-files-" & Guid.NewGuid().ToString("N"))).FullName
     End Function
