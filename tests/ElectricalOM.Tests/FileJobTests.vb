@@ -194,8 +194,6 @@ Public Class FileJobTests
     ''' </summary>
     <Fact>
     Public Sub RepairHelperReadsAProjectAndATemplateTheProgramSaved()
-        PublishDeviceLibrary()
-        WriteCircuitTypes()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
