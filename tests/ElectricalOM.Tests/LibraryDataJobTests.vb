@@ -13,10 +13,16 @@ Public Class LibraryDataJobTests
     Public Sub New()
         ProgramData.Prepare()
         ProgramData.PrepareCable()
-        _index = IO.File.ReadAllText(IO.Path.Combine(Directories.Dir.ProtectiveDevices.ToString(), "_g"))
+        _index = ReadIndex()
         PublishCascadingDevices()
         WriteLibraries()
     End Sub
+
+    ' Apart from the constructor: Mono may set up the folders' class when it compiles a method using it, before Prepare.
+    <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
+    Private Shared Function ReadIndex() As String
+        Return IO.File.ReadAllText(IO.Path.Combine(Directories.Dir.ProtectiveDevices.ToString(), "_g"))
+    End Function
 
     ''' <summary>The shipped library's index goes back as it was, so later tests see its two manufacturers only.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
