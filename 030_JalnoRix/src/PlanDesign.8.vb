@@ -424,6 +424,11 @@ Partial Public Class PlanDesign
                 If Me._DrawingCommands.ToolStripOtherActions.Parent IsNot Nothing Then Me._DrawingCommands.ToolStripOtherActions.Parent.Controls.Remove(Me._DrawingCommands.ToolStripOtherActions)
                 Me.ToolStripContainer1.RightToolStripPanel.Controls.Add(Me._DrawingCommands.ToolStripOtherActions)
 
+                ' The building strips stay in the left panel, upright. Their designer Dock of None lays
+                ' them out across under Mono, where they then take the drawing's whole width.
+                Me.ToolStripBuildingTools.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow
+                Me.ToolStripBuildingTools2.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow
+
             End If
 
         Catch ex As Exception

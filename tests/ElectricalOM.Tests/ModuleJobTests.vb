@@ -81,6 +81,32 @@ Public Class ModuleJobTests
                 tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(Function(t) t.Text = "Lights")
                 lists("Lights").Items(0).Selected = True
                 Assert.Equal("Luminaire", CStr(symbols.Block.XProperties("Name")))
+
+                ' Draw symbol places it where the user clicks on the plan, in the window as a user has it sized.
+                project.MdiParent.Size = New Size(1200, 900)
+                Application.DoEvents()
+                Dim view = CType(Member(plan, "BaseControl"), Control)
+                Dim doc = CType(Member(plan, "ActiveDoc"), MiviTro.Professional.vdObjects.vdDocument)
+                Dim click As New MouseEventArgs(MouseButtons.Left, 1, view.Width \ 4, view.Height \ 4, 0)
+                Dim at As MiviTro.Geometry.gPoint = Nothing
+                AddHandler doc.OnActionJobLoop,
+                    Sub(sender As Object, action As Object, ByRef cancel As Boolean)
+                        If at Is Nothing Then
+                            at = doc.World2PixelMatrix.GetInvertion().Transform(New MiviTro.Geometry.gPoint(click.X, click.Y, 0))
+                            Invoke(view, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, click.X, click.Y, 0))
+                            Invoke(view, "OnMouseDown", click)
+                            Invoke(view, "OnMouseUp", click)
+                        Else
+                            ' The next symbol's pick: the user ends the drawing.
+                            cancel = True
+                        End If
+                    End Sub
+                texts.AddRange(Answering(Of Form)(Sub() Invoke(plan, "ButtonDrawSymbol_Click", Member(plan, "ButtonDrawSymbol"), EventArgs.Empty), Nothing))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                Dim placed = doc.Model.Entities.Cast(Of Object)().Single(Function(f) f.GetType().Name = "GeneralSymbol")
+                Assert.Equal("Luminaire", CStr(placed.Insert.Block.Name))
+                Assert.Equal(at.x, CDbl(placed.Insert.InsertionPoint.x), 6)
+                Assert.Equal(at.y, CDbl(placed.Insert.InsertionPoint.y), 6)
             End Sub)
     End Sub
 
