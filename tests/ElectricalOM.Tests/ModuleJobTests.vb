@@ -50,7 +50,7 @@ Public Class ModuleJobTests
     ''' <summary>
     ''' The CAD plan tab joined to a project window with a board (as the licensed add-on joins it):
     ''' choosing the tab builds the plan designer in it, its circuit list offers the project's board and
-    ''' its symbol pane the shipped plan symbols.
+    ''' its symbol pane the shipped plan symbols; Draw symbol places the chosen one where the user clicks on the plan.
     ''' </summary>
     <Fact>
     Public Sub CADPlanTabOpensThePlanWithTheProjectsBoard()
