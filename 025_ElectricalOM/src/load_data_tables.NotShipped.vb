@@ -19,18 +19,6 @@ Partial Module load_data_tables
         Return Nothing
     End Function
 
-    Friend Function load_tables4E1(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tables4E2(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tables4E4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
     Friend Function load_tables4K1(ByVal TABLES As Hashtable)
         Return Nothing
     End Function
@@ -60,18 +48,6 @@ Partial Module load_data_tables
     End Function
 
     Friend Function load_17_tables4D5(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4E1(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4E2(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4E4(ByVal TABLES As Hashtable)
         Return Nothing
     End Function
 
@@ -119,10 +95,4 @@ Partial Module load_data_tables
         Return Nothing
     End Function
 
-End Module
-' STAND-IN: the installation method 12 entries (addMethods11 and addMethods13 show their form) are
-' not in the sources either; the catalogue keeps the other methods.
-Partial Public Module load_data
-    Private Sub addMethods12(ByRef methods As Hashtable)
-    End Sub
 End Module

@@ -1,0 +1,57 @@
+Imports ElectricalOMCommon
+Imports Xunit
+
+''' <summary>The cable rating tables of the catalogue (BS 7671 Appendix 4 and the others), behind the licence check.</summary>
+Public Class CableTablesJobTests
+
+    Public Sub New()
+        ProgramData.Prepare()
+        ProgramData.PrepareFrames()
+        PublishDeviceLibrary()
+        WriteCircuitTypes()
+    End Sub
+
+    ''' <summary>
+    ''' A single-phase circuit on 6491B single-core thermosetting cable (table 4E1), 2.5 mm² clipped
+    ''' direct (reference method C), calculated: its tabulated current is the table's 34 A and its R1
+    ''' half of 19 mV/A/m over its length.
+    ''' </summary>
+    <Fact>
+    Public Sub ThermosettingSingleCoreCircuitGetsItsTabulatedRating()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim circuit = net.SinglePhase
+                circuit.cable_code = "6491B/S/Cu"
+                circuit._MethodCode = "A1_11"
+                circuit.install_method_code = "1/11/1"
+                circuit.s1 = 2.5
+                texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                Assert.Equal(34, circuit.it)
+                Assert.Equal(19 * circuit.length / 2000, circuit.R1, 9)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Every cable of the catalogue finds its current-carrying capacity and voltage drop tables
+    ''' through the program's dispatcher, but those the README names as not in the sources.
+    ''' </summary>
+    <Fact>
+    Public Sub EveryCatalogueCableFindsItsTables()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                texts.AddRange(Answering(Of Form)(Sub() OpenProject(), Nothing))
+                Dim dispatcher = ProgramType("load_data_tables")
+                Dim missing As New List(Of String)
+                For Each cable As Hashtable In Electrical2OMeditionFunctions.cables.Values
+                    For Each t In {"table_A", "table_V"}
+                        If Invoke(dispatcher, "getTableOfCable", CStr(cable(t))) Is Nothing Then missing.Add(CStr(cable("code")) & " " & CStr(cable(t)))
+                    Next
+                Next
+                Assert.Empty(missing.Where(Function(m) Not m.Contains(" SANS1507-")))
+            End Sub)
+    End Sub
+
+End Class
