@@ -8,8 +8,8 @@ Partial Module load_cables_other
         'H07RN-F-M-85-M
 
         Dim table_nameA, table_nameB As String
-        table_nameA = "H07RN-F-M-85-M_A"
-        table_nameB = "H07RN-F-M-85-M_B"
+        table_nameA = "H07RN-F-M-M-85_A"
+        table_nameB = "H07RN-F-M-M-85_B"
 
         ' Both tables are created empty before any helper receives their names.
         TABLES.Add(table_nameA, New Hashtable) 'Δομή: Καλώδια κατονομαστικής τάσης Uo/U=300/500(750) Volt

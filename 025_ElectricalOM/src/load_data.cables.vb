@@ -147,6 +147,9 @@ Partial Public Module load_data
         Global.ElectricalOM.load_vodafone_cables.load_cables_VodafoneUK_1_Pair(c)
         ' The code new circuits and boards name (cable_code PVC70/S/Cu), found by code (getCable).
         load_cable_PVC70_S_Cu(c)
+        ' The flat twin and earth cable and the busbar trunking the code names by code.
+        load_cable_TWINPVC70_M_Cu(c)
+        load_cable_BUSBAR(c)
         Return c
     End Function
 
@@ -182,7 +185,75 @@ Partial Public Module load_data
         cable.Add("insulation", "PVC")
         cable.Add("form_code", "A")
         cable.Add("categories", New Integer() {1, 2, 3, 4, 5, 6, 7, 8})
-        cable.Add("methods", New String() {"D4_1", "D4_2", "D4_5", "D4_6", "D4_7", "D4_8", "D4_9", "D4_10", "C3_1", "C3_2", "G7_1", "G7_2", "H8_1", "H8_2", "H8_12", "H8_13", "H8_10", "H8_11", "H8_16", "H8_17", "I9_1", "I9_2", "J10_1", "J10_2", "A1_1", "A1_2", "A1_3", "A1_36", "A1_37", "A1_38", "A1_29", "A1_30", "A1_31", "K11_31", "K11_1", "K11_2", "K11_3", "K11_32", "K11_33", "K11_34", "K11_35", "K11_36", "K11_37", "K11_38", "K11_39", "K11_40", "K11_41", "K11_42", "C3_7", "C3_8", "C3_9", "C3_10", "C3_11", "C3_12", "C3_13", "C3_14", "C3_15", "C3_16", "H8_14", "H8_15", "C3_17", "C3_18", "C3_19", "C3_20", "C3_21", "C3_22", "A1_32", "A1_33", "A1_34", "A1_35"})
+        cable.Add("methods", New String() {"D4_1", "D4_2", "D4_5", "D4_6", "D4_7", "D4_8", "D4_9", "D4_10", "C3_1", "C3_2", "G7_1", "G7_2", "H8_1", "H8_2", "H8_12", "H8_13", "H8_10", "H8_11", "H8_16", "H8_17", "I9_1", "I9_2", "J10_1", "J10_2", "A1_1", "A1_2", "A1_3", "A1_36", "A1_37", "A1_38", "A1_29", "A1_30", "A1_31", "K11_31", "K11_1", "K11_2", "K11_3", "K11_32", "K11_33", "K11_34", "K11_35", "K11_36", "K11_37", "K11_38", "K11_39", "K11_40", "K11_41", "K11_42", "L12_1", "L12_2", "L12_3", "L12_4", "L12_5", "L12_29", "L12_30", "L12_31", "L12_32", "L12_33", "L12_34", "L12_35", "L12_36", "L12_37", "L12_38", "L12_39", "L12_40", "C3_7", "C3_8", "C3_9", "C3_10", "C3_11", "C3_12", "C3_13", "C3_14", "C3_15", "C3_16", "H8_14", "H8_15", "C3_17", "C3_18", "C3_19", "C3_20", "C3_21", "C3_22", "A1_32", "A1_33", "A1_34", "A1_35"})
+    End Sub
+
+    ''' <summary>
+    ''' Flat twin 70 °C PVC cable with protective conductor (6242Y), which the callers name by code
+    ''' (TWINPVC70/M/Cu): tables 4D5, the values of the catalogue's twin and earth cables, and as
+    ''' methods those the method tables give TWINPVC70/M/Cu.
+    ''' </summary>
+    Private Sub load_cable_TWINPVC70_M_Cu(cables As Hashtable)
+        Dim cable As New Hashtable
+        cables.Add(cables.Count, cable)
+        cable.Add("description", "Flat twin and earth PVC insulated, 70°C")
+        cable.Add("description_en", "Flat twin and earth PVC insulated, 70°C")
+        cable.Add("description_new", "Flat twin and earth PVC insulated, 70°C")
+        cable.Add("description_new_en", "Flat twin and earth PVC insulated, 70°C")
+        cable.Add("short_description", "TWINPVC70/M/Cu")
+        cable.Add("element", "Cu")
+        cable.Add("core", "M")
+        cable.Add("max_temperature1", 160)
+        cable.Add("max_temperature2", 140)
+        cable.Add("min_temperature", 20)
+        cable.Add("normal_temperature", 70)
+        cable.Add("k1_PhaseFault", 115)
+        cable.Add("k2_PhaseFault", 103)
+        cable.Add("table", "4D5")
+        cable.Add("table_A", "4D5A")
+        cable.Add("table_V", "4D5B")
+        cable.Add("table_DC", "4D5B_DC")
+        cable.Add("code", "TWINPVC70/M/Cu")
+        cable.Add("armour", "Όχι") : cable.Add("armour_en", "No")
+        cable.Add("cpc_default_flat", True)
+        cable.Add("cpc_default", True)
+        cable.Add("insulation", "PVC")
+        cable.Add("categories", New Integer() {1, 2, 3, 5, 6})
+        cable.Add("form_code", "A")
+        cable.Add("methods", New String() {"A1_8", "B2_7", "B2_77", "C3_7", "E5_3", "F6_1", "G7_5", "H8_5", "H8_10", "H8_16", "I9_5", "J10_5", "K11_10", "K11_31", "K11_34", "M13_5", "O15_1", "P100_1", "P101_1", "P102_1", "P103_1"})
+        cable.Add("Only1ph", True)
+        cable.Add("TwinEarth", True)
+    End Sub
+
+    ''' <summary>
+    ''' Busbar trunking (code BUSBAR), which a busbar trunking system's sections and the imports
+    ''' name: tables BUSBAR (load_tablesBUSBAR) and its methods Q999_1 and Q999_2 (addMethodsBUSBAR).
+    ''' </summary>
+    Private Sub load_cable_BUSBAR(cables As Hashtable)
+        Dim cable As New Hashtable
+        cables.Add(cables.Count, cable)
+        cable.Add("description", "Busbar trunking")
+        cable.Add("description_en", "Busbar trunking")
+        cable.Add("description_new", "Busbar trunking")
+        cable.Add("description_new_en", "Busbar trunking")
+        cable.Add("short_description", "BUSBAR")
+        cable.Add("element", "Cu")
+        cable.Add("core", "M")
+        cable.Add("max_temperature1", 160)
+        cable.Add("max_temperature2", 160)
+        cable.Add("min_temperature", 20)
+        cable.Add("normal_temperature", 70)
+        cable.Add("k1_PhaseFault", 115)
+        cable.Add("k2_PhaseFault", 115)
+        cable.Add("table", "BUSBAR")
+        cable.Add("table_A", "BUSBAR_A")
+        cable.Add("table_V", "BUSBAR_B")
+        cable.Add("code", "BUSBAR")
+        cable.Add("armour", "Όχι") : cable.Add("armour_en", "No")
+        cable.Add("insulation", "PVC")
+        cable.Add("categories", New Integer() {1, 2, 3, 4, 5, 6, 7, 8})
+        cable.Add("form_code", "A")
+        cable.Add("methods", New String() {"Q999_1", "Q999_2"})
     End Sub
 
 End Module

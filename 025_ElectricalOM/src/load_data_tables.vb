@@ -173,6 +173,14 @@ Partial Module load_data_tables
                 load_tablesH07RN_F_M_60(tables)
             ElseIf TableCode.StartsWith("H07RN-F-M-85") Then
                 load_tablesH07RN_F_M_85(tables)
+            ElseIf TableCode.StartsWith("H07RN-F-S-M-60") Then
+                load_tablesH07RN_F_S_60_Mobile(tables)
+            ElseIf TableCode.StartsWith("H07RN-F-S-M-85") Then
+                load_tablesH07RN_F_S_85_Mobile(tables)
+            ElseIf TableCode.StartsWith("H07RN-F-M-M-60") Then
+                load_tablesH07RN_F_M_60_Mobile(tables)
+            ElseIf TableCode.StartsWith("H07RN-F-M-M-85") Then
+                load_tablesH07RN_F_M_85_Mobile(tables)
             ElseIf TableCode.StartsWith("TFL-NKT-6C") Then
                 ' Prefixes are tested in order with StartsWith, and the first match wins. A prefix
                 ' that begins another must therefore come after it: "TFL-NKT-6C" before "TFL-NKT"

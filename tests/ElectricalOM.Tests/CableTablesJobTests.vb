@@ -50,7 +50,43 @@ Public Class CableTablesJobTests
                         If Invoke(dispatcher, "getTableOfCable", CStr(cable(t))) Is Nothing Then missing.Add(CStr(cable("code")) & " " & CStr(cable(t)))
                     Next
                 Next
-                Assert.Empty(missing.Where(Function(m) Not m.Contains(" SANS1507-")))
+                Dim unnamed = missing.Where(Function(m) Not m.Contains(" SANS1507-")).ToList()
+                Assert.True(unnamed.Count = 0, String.Join(vbLf, unnamed))
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A busbar trunking system with a section, inserted from the menus and calculated: its schedule
+    ''' (the reports tab's busbar trunking schedule data) has the system's row, with the section's
+    ''' busbar (copper, generic) and the section's row.
+    ''' </summary>
+    <Fact>
+    Public Sub BusbarTrunkingScheduleIsProduced()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                Dim supply As supply = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = OpenProject(), Nothing))
+                texts.AddRange(Answering(Of Form)(Sub() supply = InsertSupply(project), Nothing))
+                project.TreeView1.SelectedNode = supply
+                Click(project, "SB3PhNToolStripMenuItem_Click", "BTS3phToolStripMenuItem", texts)
+                Dim bts = supply.Nodes.OfType(Of db)().Single(Function(b) b.BusBarTrunkingSystem)
+                project.TreeView1.SelectedNode = bts
+                Dim at = bts.Bounds
+                texts.AddRange(Answering(Of Form)(
+                    Sub()
+                        Invoke(project, "TreeView1_RIGHTCLICK", project.TreeView1, New MouseEventArgs(MouseButtons.Right, 1, at.X + 2, at.Y + 2, 0))
+                        Dim functions = Ctl(Of ContextMenuStrip)(project, "ContextMenuStrip1").Items.OfType(Of ToolStripMenuItem)().Single(Function(x) x.Text = "BTS functions")
+                        functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(x) x.Text = "Add new BTS section").PerformClick()
+                    End Sub, Nothing))
+                Dim section = bts.Nodes.OfType(Of db)().Single()
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+
+                Dim data = CType(Invoke(ProgramType("ReportDataSetFunctions"), "GetBTSReportDataSet", project, bts), DataSet)
+                Dim row = data.Tables("BTS").Rows.Cast(Of DataRow)().Single()
+                Assert.Equal(section.it & "A Copper (Cu) Generic", CStr(row("BTS")))
             End Sub)
     End Sub
 
