@@ -3,22 +3,6 @@
 ' nothing, so getTableOfCable finds no entry for these codes, as its own comment allows.
 Partial Module load_data_tables
 
-    Friend Function load_tables4D1(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tables4D2(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tables4D4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tables4D5(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
     Friend Function load_tables4K1(ByVal TABLES As Hashtable)
         Return Nothing
     End Function
@@ -32,22 +16,6 @@ Partial Module load_data_tables
     End Function
 
     Friend Function load_tables4L4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4D1(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4D2(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4D4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4D5(ByVal TABLES As Hashtable)
         Return Nothing
     End Function
 
@@ -72,10 +40,6 @@ Partial Module load_data_tables
     End Function
 
     Friend Function load_17_tables4L4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tablesET4D5(ByVal TABLES As Hashtable)
         Return Nothing
     End Function
 

@@ -1,7 +1,7 @@
 Imports ElectricalOMCommon
 Imports Xunit
 
-''' <summary>The cable rating tables of the catalogue (BS 7671 Appendix 4 and the others), behind the licence check.</summary>
+''' <summary>The cable rating tables of the catalogue (BS 7671 Appendix 4 and the others), as the calculation and the catalogue read them, behind the licence check.</summary>
 Public Class CableTablesJobTests
 
     Public Sub New()
@@ -9,6 +9,38 @@ Public Class CableTablesJobTests
         ProgramData.PrepareFrames()
         PublishDeviceLibrary()
         WriteCircuitTypes()
+    End Sub
+
+    ''' <summary>
+    ''' A single-phase circuit on the catalogue's PVC flat twin and earth (6242Y type, table 4D5),
+    ''' clipped direct (method C), recalculated: its rating and R1 are table 4D5's, 27 A and
+    ''' 18 mV/A/m at 2.5 mm², 20 A and 29 mV/A/m at 1.5 mm², and its voltage drop follows them.
+    ''' </summary>
+    <Fact>
+    Public Sub FlatTwinAndEarthTakesTable4D5()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim circuit = net.SinglePhase
+                ' As the cable selection leaves it: the cable, method A1_8 (clipped direct) and its table key.
+                circuit.cable_code = "EarthsureFlat+E/M/Cu"
+                circuit._MethodCode = "A1_8"
+                circuit.install_method_code = "1/8/1"
+                circuit.s1 = 2.5
+                texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                Assert.Equal(27, circuit.it)
+                Assert.Equal(18 * circuit.length / 2000, circuit.R1, 9)
+                Dim vd = circuit.VD_L1_CIRCUIT_REPORT
+                Assert.True(vd > 0)
+
+                circuit.s1 = 1.5
+                texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                Assert.Equal(20, circuit.it)
+                Assert.Equal(29 * circuit.length / 2000, circuit.R1, 9)
+                Assert.Equal(vd * 29 / 18, circuit.VD_L1_CIRCUIT_REPORT, 6)
+                Assert.Empty(texts)
+            End Sub)
     End Sub
 
     ''' <summary>
