@@ -249,7 +249,9 @@ Partial Public Module load_data
         cable.Add("table_A", "BUSBAR_A")
         cable.Add("table_V", "BUSBAR_B")
         cable.Add("code", "BUSBAR")
-        cable.Add("armour", "Όχι") : cable.Add("armour_en", "No")
+        ' The trunking's case is its armour, which the CPC types and the cable details read as such.
+        cable.Add("armour", "Ναι") : cable.Add("armour_en", "Yes")
+        cable.Add("IsBusbar", True)
         cable.Add("insulation", "PVC")
         cable.Add("categories", New Integer() {1, 2, 3, 4, 5, 6, 7, 8})
         cable.Add("form_code", "A")

@@ -67,7 +67,7 @@ Public Class CableTablesJobTests
 
     ''' <summary>
     ''' Every cable of the catalogue finds its current-carrying capacity and voltage drop tables
-    ''' through the program's dispatcher, but those the README names as not in the sources.
+    ''' through the program's dispatcher, but the few the README names as not in the sources.
     ''' </summary>
     <Fact>
     Public Sub EveryCatalogueCableFindsItsTables()
@@ -82,7 +82,10 @@ Public Class CableTablesJobTests
                         If Invoke(dispatcher, "getTableOfCable", CStr(cable(t))) Is Nothing Then missing.Add(CStr(cable("code")) & " " & CStr(cable(t)))
                     Next
                 Next
-                Dim unnamed = missing.Where(Function(m) Not m.Contains(" SANS1507-")).ToList()
+                ' Named in the README: the SWA ECC (SANS 1507) and NEC single-conductor tables, whose
+                ' form the callers don't tell, and the obsolete Imperial cable's, which no loader holds.
+                Dim named = {" SANS1507-3_", " SANS1507-4_", " NEC-USA-75-S_", " NEC-USA-90-S_", " Imperial_S_"}
+                Dim unnamed = missing.Where(Function(m) Not named.Any(Function(n) m.Contains(n))).ToList()
                 Assert.True(unnamed.Count = 0, String.Join(vbLf, unnamed))
             End Sub)
     End Sub

@@ -123,9 +123,10 @@ Public Class ImportExportTests
     End Sub
 
     ' Import, Tysoft EasyCert project: the project (a zip holding certificate.easycert, written here by
-    ' the program's own Tysoft export) lists its boards, to add to the project.
+    ' the program's own Tysoft export: a three-phase board and its two circuits) lists its boards, with
+    ' their circuits on the cables their wiring maps to, to add to the project.
     <Fact>
-    Public Sub TysoftProjectListsItsBoard()
+    Public Sub TysoftProjectListsItsBoardWithItsCircuits()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
@@ -135,8 +136,6 @@ Public Class ImportExportTests
                 Dim file = NewFile("project.zip")
                 Using zip = IO.Compression.ZipFile.Open(file, IO.Compression.ZipArchiveMode.Create)
                     Dim certificate = CType(Invoke(ProgramType("TySoftExport"), "TySoftExportSupply", net.Supply), XDocument)
-                    ' The board only: each circuit's wiring maps to a cable whose rating table (4E4 and the like) is not in the sources.
-                    certificate.Descendants("TESTRESULT").Remove()
                     Using stream = zip.CreateEntry("certificate.easycert").Open()
                         certificate.Save(stream)
                     End Using
@@ -149,6 +148,13 @@ Public Class ImportExportTests
                 Dim listed = Assert.IsType(Of db)(Assert.Single(CType(Member(import, "TreeView1"), TreeView).Nodes.Cast(Of TreeNode)()))
                 Assert.Equal("[" & listed.type & "Ph] " & board.Description, listed.Text)
                 Assert.Equal(board.Description, listed.Description)
+                Assert.Equal(3, listed.type)
+                Dim circuits = listed.Nodes.OfType(Of element)().Where(Function(c) Not TypeOf c Is spare).ToList()
+                ' A row a way: the two circuits and the board's spare ways, each on the cable its wiring maps
+                ' to, the circuits' own (single-core PVC, table 4D1) with its size.
+                Assert.True(circuits.Count >= 2, circuits.Count.ToString())
+                Assert.All(circuits, Sub(c) Assert.True(c.s1 > 0 AndAlso Electrical2OMeditionFunctions.cables.ContainsKey(c.cable), c.cable_code & " " & c.s1))
+                Assert.Equal({net.ThreePhase.cable_code}, circuits.Select(Function(c) c.cable_code).Distinct().ToArray())
             End Sub)
     End Sub
 

@@ -124,7 +124,6 @@ Public Class ImportJobTests
                 Dim board = CType(net.ThreePhase.Parent, db)
                 Dim file = NewFile(".MobileEOM")
                 Try
-                    PublishCableList(board.cable, net.ThreePhase.cable, net.SinglePhase.cable)
                     texts.AddRange(Answer(Sub() Invoke(window, "AllToolStripMenuItem_Click", Member(window, "AllToolStripMenuItem"), EventArgs.Empty),
                                           AddressOf Finishing, Function(f) Not TypeOf f Is Global.ElectricalOM.main AndAlso Not TypeOf f Is Global.ElectricalOM.mainform AndAlso ChooseFile(f, file)))
                     Assert.Contains("Message: Successful export of MobileEOM file", texts)
@@ -151,18 +150,6 @@ Public Class ImportJobTests
                     MobileEOMFunctions.dicCPCID_Description = Nothing
                 End Try
             End Sub)
-    End Sub
-
-    ''' <summary>
-    ''' The mobile app's cable list, which is not in the sources (README), published for the given
-    ''' cables as MainWindowJobTests does: each with its one CPC type, a separate conductor.
-    ''' </summary>
-    Private Shared Sub PublishCableList(ParamArray cables As Integer())
-        MobileEOMFunctions.dicCableID_CPCTypes = New Dictionary(Of String, List(Of String))
-        For Each c In cables
-            MobileEOMFunctions.dicCableID_CPCTypes(CStr(c)) = New List(Of String) From {CStr(CInt(Functions.CPCType.Separate))}
-        Next
-        MobileEOMFunctions.dicCPCID_Description = New Dictionary(Of String, String) From {{CStr(CInt(Functions.CPCType.Separate)), "Separate conductor"}}
     End Sub
 
     ''' <summary>The export wizard taken on with Next to its end and Finish; False for any other form.</summary>

@@ -465,7 +465,7 @@ Public Class MainWindowJobTests
                 Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
                 Dim board = CType(net.ThreePhase.Parent, db)
                 Dim file = NewExportFile()
-                texts.AddRange(Exporting(Sub() Invoke(window, "AllToolStripMenuItem_Click", Member(window, "AllToolStripMenuItem"), EventArgs.Empty), file, board.cable, net.ThreePhase.cable, net.SinglePhase.cable))
+                texts.AddRange(Exporting(Sub() Invoke(window, "AllToolStripMenuItem_Click", Member(window, "AllToolStripMenuItem"), EventArgs.Empty), file))
                 Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("Error")), String.Join(vbLf, texts))
                 Assert.Contains("Message: Successful export of MobileEOM file", texts)
                 Dim origin = XDocument.Load(file).Root.Element("Origin")
@@ -489,17 +489,20 @@ Public Class MainWindowJobTests
                 Dim net = BuildNetwork(texts)
                 Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
                 Dim board = CType(net.ThreePhase.Parent, db)
-                Dim listed = {net.ThreePhase.cable, net.SinglePhase.cable, 0}
-                board.cable = listed.Max() + 1
+                ' The app's list (shipped) holds every cable of the catalogue: a cable past its end, as
+                ' a project of a later catalogue names it.
+                board.cable = Electrical2OMeditionFunctions.cables.Count
+                MobileEOMFunctions.setCableID_CPCTypes()
+                Dim defaultType = MobileEOMFunctions.dicCableID_CPCTypes("0")(0)
                 net.Project.TreeView1.SelectedNode = board
                 Dim file = NewExportFile()
-                texts.AddRange(Exporting(Sub() Invoke(window, "SelectedToolStripMenuItem_Click", Member(window, "SelectedToolStripMenuItem"), EventArgs.Empty), file, listed))
+                texts.AddRange(Exporting(Sub() Invoke(window, "SelectedToolStripMenuItem_Click", Member(window, "SelectedToolStripMenuItem"), EventArgs.Empty), file))
                 Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("Error: Error exporting")), String.Join(vbLf, texts))
                 Assert.Contains("Error: Error during export. The cable of " & net.Supply.Text & " -> " & board.Description & " cannot be exported", String.Join(vbLf, texts))
                 Assert.Contains("Message: Successful export of MobileEOM file", texts)
                 Dim written = Assert.Single(XDocument.Load(file).Root.Element("Origin").Elements("DB"))
                 Assert.Equal(board.Key, written.Attribute("ID").Value)
-                Assert.Equal(CStr(CInt(Functions.CPCType.Separate)), written.Attribute("CPCTypeID").Value)
+                Assert.Equal(defaultType, written.Attribute("CPCTypeID").Value)
             End Sub)
     End Sub
 
@@ -508,17 +511,11 @@ Public Class MainWindowJobTests
     End Function
 
     ''' <summary>
-    ''' The export run with the mobile app's cable list, which is not in the sources (README), published
-    ''' for the given cables as the program's "Gen cables list" writes it: each a single-core unarmoured
-    ''' cable with its one CPC type, a separate conductor. The wizard is taken on with Next to its end and
-    ''' Finish, the file chosen in the save dialog; the boxes' texts.
+    ''' The export run with the mobile app's cable and CPC lists the program ships (read again from its
+    ''' resources). The wizard is taken on with Next to its end and Finish, the file chosen in the save
+    ''' dialog; the boxes' texts.
     ''' </summary>
-    Private Shared Function Exporting(action As Action, file As String, ParamArray cables As Integer()) As List(Of String)
-        MobileEOMFunctions.dicCableID_CPCTypes = New Dictionary(Of String, List(Of String))
-        For Each c In cables
-            MobileEOMFunctions.dicCableID_CPCTypes(CStr(c)) = New List(Of String) From {CStr(CInt(Functions.CPCType.Separate))}
-        Next
-        MobileEOMFunctions.dicCPCID_Description = New Dictionary(Of String, String) From {{CStr(CInt(Functions.CPCType.Separate)), "Separate conductor"}}
+    Private Shared Function Exporting(action As Action, file As String) As List(Of String)
         Dim texts As New List(Of String)
         Dim idle As EventHandler =
             Sub(s, e)
