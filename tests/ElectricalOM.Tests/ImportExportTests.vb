@@ -123,8 +123,8 @@ Public Class ImportExportTests
     End Sub
 
     ' Import, Tysoft EasyCert project: the project (a zip holding certificate.easycert, written here by
-    ' the program's own Tysoft export: a three-phase board and its two circuits) lists its boards, with
-    ' their circuits on the cables their wiring maps to, to add to the project.
+    ' the program's own Tysoft export: a three-phase board and its two circuits, one on armoured XLPE)
+    ' lists its boards, with their circuits on the cables their wiring maps to, to add to the project.
     <Fact>
     Public Sub TysoftProjectListsItsBoardWithItsCircuits()
         Ui.Run(
@@ -133,6 +133,13 @@ Public Class ImportExportTests
                 Dim net = BuildNetwork(texts)
                 Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
                 Dim board = CType(net.Supply.Nodes(0), db)
+                ' The three-phase circuit on steel wire armoured XLPE cable (EasyCert's wiring "G", table 4E4), clipped direct.
+                Dim swa = Electrical2OMeditionFunctions.cables.Keys.Cast(Of Integer)().Single(Function(k) CStr(Electrical2OMeditionFunctions.cables(k)("code")) = "XLPE90/M/Cu")
+                net.ThreePhase.cable = swa
+                net.ThreePhase.cable_code = "XLPE90/M/Cu"
+                net.ThreePhase.CableActualCode = "XLPE90/M/Cu"
+                net.ThreePhase._MethodCode = "A1_5"
+                net.ThreePhase.install_method_code = "1/5/3"
                 Dim file = NewFile("project.zip")
                 Using zip = IO.Compression.ZipFile.Open(file, IO.Compression.ZipArchiveMode.Create)
                     Dim certificate = CType(Invoke(ProgramType("TySoftExport"), "TySoftExportSupply", net.Supply), XDocument)
@@ -151,10 +158,12 @@ Public Class ImportExportTests
                 Assert.Equal(3, listed.type)
                 Dim circuits = listed.Nodes.OfType(Of element)().Where(Function(c) Not TypeOf c Is spare).ToList()
                 ' A row a way: the two circuits and the board's spare ways, each on the cable its wiring maps
-                ' to, the circuits' own (single-core PVC, table 4D1) with its size.
+                ' to with its size: the armoured XLPE circuit on the catalogue's XLPE90/M/Cu.
                 Assert.True(circuits.Count >= 2, circuits.Count.ToString())
                 Assert.All(circuits, Sub(c) Assert.True(c.s1 > 0 AndAlso Electrical2OMeditionFunctions.cables.ContainsKey(c.cable), c.cable_code & " " & c.s1))
-                Assert.Equal({net.ThreePhase.cable_code}, circuits.Select(Function(c) c.cable_code).Distinct().ToArray())
+                Dim armoured = Assert.Single(circuits, Function(c) c.cable_code = "XLPE90/M/Cu")
+                Assert.Equal(swa, armoured.cable)
+                Assert.Equal("A1_5", armoured._MethodCode)
             End Sub)
     End Sub
 
