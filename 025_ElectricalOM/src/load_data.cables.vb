@@ -186,13 +186,13 @@ Partial Public Module load_data
         cable.Add("insulation", "PVC")
         cable.Add("form_code", "A")
         cable.Add("categories", New Integer() {1, 2, 3, 4, 5, 6, 7, 8})
-        cable.Add("methods", New String() {"D4_1", "D4_2", "D4_5", "D4_6", "D4_7", "D4_8", "D4_9", "D4_10", "C3_1", "C3_2", "G7_1", "G7_2", "H8_1", "H8_2", "H8_12", "H8_13", "H8_10", "H8_11", "H8_16", "H8_17", "I9_1", "I9_2", "J10_1", "J10_2", "A1_1", "A1_2", "A1_3", "A1_36", "A1_37", "A1_38", "A1_29", "A1_30", "A1_31", "K11_31", "K11_1", "K11_2", "K11_3", "K11_32", "K11_33", "K11_34", "K11_35", "K11_36", "K11_37", "K11_38", "K11_39", "K11_40", "K11_41", "K11_42", "L12_1", "L12_2", "L12_3", "L12_4", "L12_5", "L12_29", "L12_30", "L12_31", "L12_32", "L12_33", "L12_34", "L12_35", "L12_36", "L12_37", "L12_38", "L12_39", "L12_40", "C3_7", "C3_8", "C3_9", "C3_10", "C3_11", "C3_12", "C3_13", "C3_14", "C3_15", "C3_16", "H8_14", "H8_15", "C3_17", "C3_18", "C3_19", "C3_20", "C3_21", "C3_22", "A1_32", "A1_33", "A1_34", "A1_35"})
+        cable.Add("methods", New String() {"D4_1", "D4_2", "D4_5", "D4_6", "D4_7", "D4_8", "D4_9", "D4_10", "C3_1", "C3_2", "G7_1", "G7_2", "H8_1", "H8_2", "H8_12", "H8_13", "H8_10", "H8_11", "H8_16", "H8_17", "I9_1", "I9_2", "J10_1", "J10_2", "A1_1", "A1_2", "A1_3", "A1_36", "A1_37", "A1_38", "A1_29", "A1_30", "A1_31", "K11_31", "K11_1", "K11_2", "K11_3", "K11_32", "K11_33", "K11_34", "K11_35", "K11_36", "K11_37", "K11_38", "K11_39", "K11_40", "K11_41", "K11_42", "C3_7", "C3_8", "C3_9", "C3_10", "C3_11", "C3_12", "C3_13", "C3_14", "C3_15", "C3_16", "H8_14", "H8_15", "C3_17", "C3_18", "C3_19", "C3_20", "C3_21", "C3_22", "A1_32", "A1_33", "A1_34", "A1_35"})
     End Sub
 
     ''' <summary>
     ''' Flat twin 70 °C PVC cable with protective conductor (6242Y), which the callers name by code
     ''' (TWINPVC70/M/Cu): tables 4D5, the values of the catalogue's twin and earth cables, and as
-    ''' methods those the method tables give TWINPVC70/M/Cu.
+    ''' methods those the method tables give TWINPVC70/M/Cu that table 4D5 has a column for.
     ''' </summary>
     Private Sub load_cable_TWINPVC70_M_Cu(cables As Hashtable)
         Dim cable As New Hashtable
@@ -221,7 +221,7 @@ Partial Public Module load_data
         cable.Add("insulation", "PVC")
         cable.Add("categories", New Integer() {1, 2, 3, 5, 6})
         cable.Add("form_code", "A")
-        cable.Add("methods", New String() {"A1_8", "B2_7", "B2_77", "C3_7", "E5_3", "F6_1", "G7_5", "H8_5", "H8_10", "H8_16", "I9_5", "J10_5", "K11_10", "K11_31", "K11_34", "M13_5", "O15_1", "P100_1", "P101_1", "P102_1", "P103_1"})
+        cable.Add("methods", New String() {"A1_8", "B2_7", "B2_77", "F6_1", "O15_1", "P100_1", "P101_1", "P102_1", "P103_1"})
         cable.Add("Only1ph", True)
         cable.Add("TwinEarth", True)
     End Sub
@@ -261,8 +261,9 @@ Partial Public Module load_data
 
     ''' <summary>
     ''' Multicore 90 °C thermosetting insulated steel wire armoured cable (BS 5467/6724), which the
-    ''' imports name by code (XLPE90/M/Cu; Tysoft's wiring "G"): tables 4E4, and the values (armour
-    ''' sections, armour resistance, methods) of the catalogue's cables whose tables are its own.
+    ''' imports name by code (XLPE90/M/Cu; Tysoft's wiring "G"): tables 4E4, the values (armour
+    ''' sections, armour resistance) of the catalogue's cables whose tables are its own, and as methods
+    ''' those the method tables give XLPE90/M/Cu that table 4E4 has a column for.
     ''' </summary>
     Private Sub load_cable_XLPE90_M_Cu(cables As Hashtable)
         Dim cable As New Hashtable
@@ -291,7 +292,7 @@ Partial Public Module load_data
         cable.Add("insulation", "XLPE")
         cable.Add("form_code", "G")
         cable.Add("categories", New Integer() {1, 4, 5, 6, 8})
-        cable.Add("methods", New String() {"A1_4", "A1_5", "K11_4", "K11_5", "A1_29", "A1_30", "A1_32", "A1_33", "A1_34", "A1_35", "A1_36", "A1_37", "K11_31", "K11_32", "K11_34", "K11_35", "K11_37", "K11_38", "K11_40", "K11_41", "M13_1", "M13_2", "S23_1", "S23_2", "T24_1", "T24_2", "S23_3", "S23_4", "L117_1", "L117_2", "L118_1", "L118_2", "L119_1", "L119_2", "L120_1", "L120_2"})
+        cable.Add("methods", New String() {"A1_4", "A1_5", "B2_1", "B2_2", "K11_4", "K11_5", "A1_29", "A1_30", "A1_32", "A1_33", "A1_34", "A1_35", "A1_36", "A1_37", "K11_31", "K11_32", "K11_34", "K11_35", "K11_37", "K11_38", "K11_40", "K11_41", "M13_1", "M13_2", "S23_1", "S23_2", "S23_3", "S23_4", "T24_1", "T24_2"})
         If Electrical2OMeditionFunctions.ElectricalCalc = False Then
             cable.Add("armourCoefficientR", 0.199771)
             cable.Add("armourCoefficientX", 0.0003)
