@@ -3,18 +3,6 @@
 ' nothing, so getTableOfCable finds no entry for these codes, as its own comment allows.
 Partial Module load_data_tables
 
-    Friend Function load_tables4E1(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tables4E2(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tables4E4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
     Friend Function load_tables4K1(ByVal TABLES As Hashtable)
         Return Nothing
     End Function
@@ -28,18 +16,6 @@ Partial Module load_data_tables
     End Function
 
     Friend Function load_tables4L4(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4E1(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4E2(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_17_tables4E4(ByVal TABLES As Hashtable)
         Return Nothing
     End Function
 
@@ -83,10 +59,4 @@ Partial Module load_data_tables
         Return Nothing
     End Function
 
-End Module
-' STAND-IN: the installation method 12 entries (addMethods11 and addMethods13 show their form) are
-' not in the sources either; the catalogue keeps the other methods.
-Partial Public Module load_data
-    Private Sub addMethods12(ByRef methods As Hashtable)
-    End Sub
 End Module

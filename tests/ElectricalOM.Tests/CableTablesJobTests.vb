@@ -1,7 +1,7 @@
 Imports ElectricalOMCommon
 Imports Xunit
 
-''' <summary>The BS 7671 rating and voltage-drop tables of the 4D cables, as the calculation and the catalogue read them.</summary>
+''' <summary>The cable rating tables of the catalogue (BS 7671 Appendix 4 and the others), as the calculation and the catalogue read them, behind the licence check.</summary>
 Public Class CableTablesJobTests
 
     Public Sub New()
@@ -42,27 +42,84 @@ Public Class CableTablesJobTests
     End Sub
 
     ''' <summary>
-    ''' Every cable of the catalogue the main window loads whose tables are 4D1, 4D2, 4D4, 4D5 or
-    ''' ET4D5 finds both its rating (A) and its voltage-drop (B) table.
+    ''' A single-phase circuit on 6491B single-core thermosetting cable (table 4E1), 2.5 mm² clipped
+    ''' direct (reference method C), calculated: its tabulated current is the table's 34 A and its R1
+    ''' half of 19 mV/A/m over its length.
     ''' </summary>
     <Fact>
-    Public Sub EveryCableOfThe4DTablesFindsBothItsTables()
+    Public Sub ThermosettingSingleCoreCircuitGetsItsTabulatedRating()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim circuit = net.SinglePhase
+                circuit.cable_code = "6491B/S/Cu"
+                circuit._MethodCode = "A1_11"
+                circuit.install_method_code = "1/11/1"
+                circuit.s1 = 2.5
+                texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                Assert.Equal(34, circuit.it)
+                Assert.Equal(19 * circuit.length / 2000, circuit.R1, 9)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Every cable of the catalogue finds its current-carrying capacity and voltage drop tables
+    ''' through the program's dispatcher, but the few the README names as not in the sources.
+    ''' </summary>
+    <Fact>
+    Public Sub EveryCatalogueCableFindsItsTables()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
                 texts.AddRange(Answering(Of Form)(Sub() OpenProject(), Nothing))
-                Dim loader = ProgramType("load_data_tables")
-                Dim seen As New HashSet(Of String)
+                Dim dispatcher = ProgramType("load_data_tables")
+                Dim missing As New List(Of String)
                 For Each cable As Hashtable In Electrical2OMeditionFunctions.cables.Values
-                    Dim a = CStr(cable("table_A"))
-                    Dim code = System.Text.RegularExpressions.Regex.Match(If(a, ""), "^(ET)?4D[1245](?=A$)").Value
-                    If code = "" Then Continue For
-                    seen.Add(code)
-                    Assert.True(Invoke(loader, "getTableOfCable", a) IsNot Nothing, CStr(cable("code")) & " " & a)
-                    Assert.True(Invoke(loader, "getTableOfCable", CStr(cable("table_V"))) IsNot Nothing, CStr(cable("code")) & " " & CStr(cable("table_V")))
+                    For Each t In {"table_A", "table_V"}
+                        If Invoke(dispatcher, "getTableOfCable", CStr(cable(t))) Is Nothing Then missing.Add(CStr(cable("code")) & " " & CStr(cable(t)))
+                    Next
                 Next
-                Assert.Equal({"4D1", "4D2", "4D4", "4D5", "ET4D5"}, seen.OrderBy(Function(c) c).ToArray())
-                Assert.Empty(texts)
+                ' Named in the README: the SWA ECC (SANS 1507) and NEC single-conductor tables, whose
+                ' form the callers don't tell, and the obsolete Imperial cable's, which no loader holds.
+                Dim named = {" SANS1507-3_", " SANS1507-4_", " NEC-USA-75-S_", " NEC-USA-90-S_", " Imperial_S_"}
+                Dim unnamed = missing.Where(Function(m) Not named.Any(Function(n) m.Contains(n))).ToList()
+                Assert.True(unnamed.Count = 0, String.Join(vbLf, unnamed))
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A busbar trunking system with a section, inserted from the menus and calculated: its schedule
+    ''' (the reports tab's busbar trunking schedule data) has the system's row, with the section's
+    ''' busbar (copper, generic) and the section's row.
+    ''' </summary>
+    <Fact>
+    Public Sub BusbarTrunkingScheduleIsProduced()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                Dim supply As supply = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = OpenProject(), Nothing))
+                texts.AddRange(Answering(Of Form)(Sub() supply = InsertSupply(project), Nothing))
+                project.TreeView1.SelectedNode = supply
+                Click(project, "SB3PhNToolStripMenuItem_Click", "BTS3phToolStripMenuItem", texts)
+                Dim bts = supply.Nodes.OfType(Of db)().Single(Function(b) b.BusBarTrunkingSystem)
+                project.TreeView1.SelectedNode = bts
+                Dim at = bts.Bounds
+                texts.AddRange(Answering(Of Form)(
+                    Sub()
+                        Invoke(project, "TreeView1_RIGHTCLICK", project.TreeView1, New MouseEventArgs(MouseButtons.Right, 1, at.X + 2, at.Y + 2, 0))
+                        Dim functions = Ctl(Of ContextMenuStrip)(project, "ContextMenuStrip1").Items.OfType(Of ToolStripMenuItem)().Single(Function(x) x.Text = "BTS functions")
+                        functions.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(x) x.Text = "Add new BTS section").PerformClick()
+                    End Sub, Nothing))
+                Dim section = bts.Nodes.OfType(Of db)().Single()
+                texts.AddRange(Answering(Of Form)(Sub() project.updatecalcs(False), Nothing))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+
+                Dim data = CType(Invoke(ProgramType("ReportDataSetFunctions"), "GetBTSReportDataSet", project, bts), DataSet)
+                Dim row = data.Tables("BTS").Rows.Cast(Of DataRow)().Single()
+                Assert.Equal(section.it & "A Copper (Cu) Generic", CStr(row("BTS")))
             End Sub)
     End Sub
 

@@ -114,20 +114,26 @@ Public Class ImportExportTests
     End Sub
 
     ' Import, Tysoft EasyCert project: the project (a zip holding certificate.easycert, written here by
-    ' the program's own Tysoft export) lists its boards, to add to the project.
+    ' the program's own Tysoft export: a three-phase board and its two circuits, one on armoured XLPE)
+    ' lists its boards, with their circuits on the cables their wiring maps to, to add to the project.
     <Fact>
-    Public Sub TysoftProjectListsItsBoard()
+    Public Sub TysoftProjectListsItsBoardWithItsCircuits()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
                 Dim net = BuildNetwork(texts)
                 Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
                 Dim board = CType(net.Supply.Nodes(0), db)
+                ' The three-phase circuit on steel wire armoured XLPE cable (EasyCert's wiring "G", table 4E4), clipped direct.
+                Dim swa = Electrical2OMeditionFunctions.cables.Keys.Cast(Of Integer)().Single(Function(k) CStr(Electrical2OMeditionFunctions.cables(k)("code")) = "XLPE90/M/Cu")
+                net.ThreePhase.cable = swa
+                net.ThreePhase.cable_code = "XLPE90/M/Cu"
+                net.ThreePhase.CableActualCode = "XLPE90/M/Cu"
+                net.ThreePhase._MethodCode = "A1_5"
+                net.ThreePhase.install_method_code = "1/5/3"
                 Dim file = NewFile("project.zip")
                 Using zip = IO.Compression.ZipFile.Open(file, IO.Compression.ZipArchiveMode.Create)
                     Dim certificate = CType(Invoke(ProgramType("TySoftExport"), "TySoftExportSupply", net.Supply), XDocument)
-                    ' The board only: each circuit's wiring maps to a cable whose rating table (4E4 and the like) is not in the sources.
-                    certificate.Descendants("TESTRESULT").Remove()
                     Using stream = zip.CreateEntry("certificate.easycert").Open()
                         certificate.Save(stream)
                     End Using
@@ -140,6 +146,15 @@ Public Class ImportExportTests
                 Dim listed = Assert.IsType(Of db)(Assert.Single(CType(Member(import, "TreeView1"), TreeView).Nodes.Cast(Of TreeNode)()))
                 Assert.Equal("[" & listed.type & "Ph] " & board.Description, listed.Text)
                 Assert.Equal(board.Description, listed.Description)
+                Assert.Equal(3, listed.type)
+                Dim circuits = listed.Nodes.OfType(Of element)().Where(Function(c) Not TypeOf c Is spare).ToList()
+                ' A row a way: the two circuits and the board's spare ways, each on the cable its wiring maps
+                ' to with its size: the armoured XLPE circuit on the catalogue's XLPE90/M/Cu.
+                Assert.True(circuits.Count >= 2, circuits.Count.ToString())
+                Assert.All(circuits, Sub(c) Assert.True(c.s1 > 0 AndAlso Electrical2OMeditionFunctions.cables.ContainsKey(c.cable), c.cable_code & " " & c.s1))
+                Dim armoured = Assert.Single(circuits, Function(c) c.cable_code = "XLPE90/M/Cu")
+                Assert.Equal(swa, armoured.cable)
+                Assert.Equal("A1_5", armoured._MethodCode)
             End Sub)
     End Sub
 
