@@ -82,9 +82,7 @@ Public Class ModuleJobTests
                 lists("Lights").Items(0).Selected = True
                 Assert.Equal("Luminaire", CStr(symbols.Block.XProperties("Name")))
 
-                ' Draw symbol places it where the user clicks on the plan, in the window as a user has it sized.
-                project.MdiParent.Size = New Size(1200, 900)
-                Application.DoEvents()
+                ' Draw symbol places it where the user clicks on the plan.
                 Dim view = CType(Member(plan, "BaseControl"), Control)
                 Dim doc = CType(Member(plan, "ActiveDoc"), MiviTro.Professional.vdObjects.vdDocument)
                 Dim click As New MouseEventArgs(MouseButtons.Left, 1, view.Width \ 4, view.Height \ 4, 0)
