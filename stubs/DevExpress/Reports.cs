@@ -355,7 +355,9 @@ namespace DevExpress.XtraReports.UI
 
     public class XRTableCell : XRLabel
     {
-        public double Weight { get; set; } = 1;
+        double? weight;
+        /// <summary>The cell's share of its row's width: as in the suite, a cell given only its width takes that width.</summary>
+        public double Weight { get => weight ?? WidthF; set => weight = value; }
         public int RowSpan { get; set; } = 1;
         public XRTableRow Row => Parent as XRTableRow;
     }
