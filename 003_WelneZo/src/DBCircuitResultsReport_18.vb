@@ -6,13 +6,13 @@ Public Class DBCircuitResultsReport_18
     Inherits ListReport
 
     Friend Shared ReadOnly ResultColumns As String(,) = {
-        {"No", "Cct", "35", ""}, {"Description", "Description", "150", ""}, {"TypeWiring", "Wiring", "40", ""},
-        {"ReferenceMethod", "Ref", "35", ""}, {"PointsServed", "Pts", "30", ""}, {"Live", "Live", "35", ""}, {"cpc", "cpc", "35", ""},
-        {"maxTime", "Max t", "35", ""}, {"opd_", "BS (EN)", "55", ""}, {"opd_type", "Type", "35", ""}, {"opd_rating", "In", "35", ""},
-        {"opd_ka", "kA", "30", ""}, {"maxZs", "Max Zs", "45", ""}, {"ring_r1", "r1", "35", ""}, {"ring_rn", "rn", "35", ""}, {"ring_r2", "r2", "35", ""},
-        {"R1R2", "R1+R2", "40", ""}, {"R2", "R2", "35", ""}, {"TestVolts", "V", "35", ""}, {"MOhms_LL", "L-L MΩ", "40", ""}, {"MOhms_LE", "L-E MΩ", "40", ""},
-        {"Polarity", "Pol", "30", ""}, {"Zs", "Zs", "40", ""}, {"RCD_ma", "IΔn", "35", ""}, {"RCD_time_In", "ms", "35", ""},
-        {"RCD_test_operation", "Test", "30", ""}, {"AFDD", "AFDD", "35", ""}, {"RemarksCircuit", "Remarks", "100", ""}}
+        {"No", "Cct", "30", ""}, {"Description", "Description", "130", ""}, {"TypeWiring", "Wiring", "40", ""},
+        {"ReferenceMethod", "Ref", "30", ""}, {"PointsServed", "Pts", "30", ""}, {"Live", "Live", "30", ""}, {"cpc", "cpc", "30", ""},
+        {"maxTime", "Max t", "30", ""}, {"opd_", "BS (EN)", "50", ""}, {"opd_type", "Type", "30", ""}, {"opd_rating", "In", "30", ""},
+        {"opd_ka", "kA", "30", ""}, {"maxZs", "Max Zs", "40", ""}, {"ring_r1", "r1", "30", ""}, {"ring_rn", "rn", "30", ""}, {"ring_r2", "r2", "30", ""},
+        {"R1R2", "R1+R2", "40", ""}, {"R2", "R2", "30", ""}, {"TestVolts", "V", "30", ""}, {"MOhms_LL", "L-L MΩ", "35", ""}, {"MOhms_LE", "L-E MΩ", "35", ""},
+        {"Polarity", "Pol", "30", ""}, {"Zs", "Zs", "35", ""}, {"RCD_ma", "IΔn", "30", ""}, {"RCD_time_In", "ms", "30", ""},
+        {"RCD_test_operation", "Test", "30", ""}, {"AFDD", "AFDD", "40", ""}, {"RemarksCircuit", "Remarks", "80", ""}}
 
     Public Sub New()
         MyBase.New("SCHEDULE OF TEST RESULTS", "Result", ResultColumns, "Color", "HasCalc")
@@ -48,14 +48,14 @@ Public Class DBCircuitResultsReport_18_2RCD
 
     Public Sub New()
         MyBase.New("SCHEDULE OF TEST RESULTS", "Result", New String(,) {
-            {"No", "Cct", "35", ""}, {"Description", "Description", "150", ""}, {"TypeWiring", "Wiring", "40", ""},
-            {"ReferenceMethod", "Ref", "35", ""}, {"Live", "Live", "35", ""}, {"cpc", "cpc", "35", ""},
-            {"opd_", "BS (EN)", "55", ""}, {"opd_type", "Type", "35", ""}, {"opd_rating", "In", "35", ""}, {"maxZs", "Max Zs", "45", ""},
-            {"ring_r1", "r1", "35", ""}, {"ring_rn", "rn", "35", ""}, {"ring_r2", "r2", "35", ""}, {"R1R2", "R1+R2", "40", ""}, {"R2", "R2", "35", ""},
-            {"MOhms_LL", "L-L MΩ", "40", ""}, {"MOhms_LE", "L-E MΩ", "40", ""}, {"Polarity", "Pol", "30", ""}, {"Zs", "Zs", "40", ""},
-            {"RCD_BSEN", "RCD BS (EN)", "50", ""}, {"RCDtype", "RCD type", "40", ""}, {"RCD_ma", "IΔn", "35", ""},
-            {"RCD_time_In", "ms @IΔn", "40", ""}, {"RCD_time_5In", "ms @5IΔn", "40", ""}, {"RCD_test_operation", "Test", "30", ""},
-            {"RemarksCircuit", "Remarks", "100", ""}}, "Color", "HasCalc")
+            {"No", "Cct", "30", ""}, {"Description", "Description", "150", ""}, {"TypeWiring", "Wiring", "40", ""},
+            {"ReferenceMethod", "Ref", "30", ""}, {"Live", "Live", "30", ""}, {"cpc", "cpc", "30", ""},
+            {"opd_", "BS (EN)", "50", ""}, {"opd_type", "Type", "30", ""}, {"opd_rating", "In", "30", ""}, {"maxZs", "Max Zs", "40", ""},
+            {"ring_r1", "r1", "30", ""}, {"ring_rn", "rn", "30", ""}, {"ring_r2", "r2", "30", ""}, {"R1R2", "R1+R2", "40", ""}, {"R2", "R2", "30", ""},
+            {"MOhms_LL", "L-L MΩ", "35", ""}, {"MOhms_LE", "L-E MΩ", "35", ""}, {"Polarity", "Pol", "30", ""}, {"Zs", "Zs", "35", ""},
+            {"RCD_BSEN", "RCD BS (EN)", "50", ""}, {"RCDtype", "RCD type", "35", ""}, {"RCD_ma", "IΔn", "30", ""},
+            {"RCD_time_In", "ms @IΔn", "35", ""}, {"RCD_time_5In", "ms @5IΔn", "35", ""}, {"RCD_test_operation", "Test", "30", ""},
+            {"RemarksCircuit", "Remarks", "80", ""}}, "Color", "HasCalc")
         Landscape = True
         DBCircuitResultsReport_18.AddBoardRow(Me)
     End Sub

@@ -15,6 +15,7 @@ Public Class ListReport
     Protected Sub New(title As String, member As String, columns As String(,), ParamArray parameterNames As String())
         DataMember = member
         Margins = New DevExpress.Drawing.DXMargins(50, 50, 50, 50)
+        PaperKind = DevExpress.Drawing.Printing.DXPaperKind.A4
         Dim header As New ReportHeaderBand With {.HeightF = 60}
         TitleLabel = New XRLabel With {.Text = title, .BoundsF = New RectangleF(0, 0, 700, 30)}
         header.Controls.Add(TitleLabel)

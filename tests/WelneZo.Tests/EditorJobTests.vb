@@ -82,7 +82,7 @@ Public Class EditorJobTests
         End Get
     End Property
 
-    ''' <summary>The 2026 certificates print from their editor (as for a submission) with the client, address, engineer and a test value.</summary>
+    ''' <summary>The 2026 certificates print from their editor (as for a submission) with the client, address, engineer and a test value, and their schedule of test results with all its columns.</summary>
     <Theory, MemberData(NameOf(Certificates2026))>
     Public Sub Certificate2026PrintsFromItsEditor(tag As Integer)
         Using db As New TempDatabase
@@ -90,7 +90,8 @@ Public Class EditorJobTests
             uk.GridControl1.DataSource = New List(Of CertificateBase)
             Dim c = UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2026, tag, False)
             Dim t As New DBTest(Nothing, c, False, 1) With {.Description = "DB1"}
-            t.AddDBRow(New DBRow(Nothing, t, 1) With {.CircuitNo = "1", .Description = "Sockets", .Zs = "0.83"})
+            t.AddDBRow(New DBRow(Nothing, t, 1) With {.CircuitNo = "1", .Description = "Kitchen ring", .Zs = "0.83"})
+            t.AddDBRow(New DBRow(Nothing, t, 1) With {.CircuitNo = "2", .Description = "Garage radial", .Zs = "1.12", .Remarks = "Lid cracked"})
             Select Case True
                 Case TypeOf c Is ElectricalInstallationCertificate
                     CType(c, ElectricalInstallationCertificate).P1_Client = "Mrs Ada Smith"
@@ -115,6 +116,13 @@ Public Class EditorJobTests
             For Each expected In {"Mrs Ada Smith", "12 Mill Lane", "John Tester", "0.83"}
                 Assert.Contains(expected, text)
             Next
+            ' The schedule of test results prints each description whole and every column, the last ones too.
+            If TypeOf c IsNot MinorWorksCertificate Then
+                For Each expected In {"Kitchen ring", "Garage radial", "Lid cracked"}
+                    Assert.Contains(expected, text)
+                Next
+                Assert.Matches("Test +AFDD +Remarks", text)
+            End If
         End Using
     End Sub
 
