@@ -191,6 +191,22 @@ Public MustInherit Class CircuitEditorBase
         Button1.Enabled = False
     End Sub
 
+    ''' <summary>
+    ''' The size lists for the regulation: under NEC the AWG/kcmil sizes in mm² (those the circuit
+    ''' grids' CSA selector lists, which the NEC cable tables hold), else the metric sizes.
+    ''' </summary>
+    Private Sub FillSizes()
+        Dim sizes As IEnumerable(Of Double) = CPCSizes
+        If ElectricalOMCommon.GlobalData.CoreRegulation = ElectricalOMCommon.GlobalData.EnumCoreRegulation.NEC_USA Then sizes = Functions.getCPCSeparateRX2(True).Item("PVC").Keys
+        If ComboBox4.Items.Cast(Of Double)().SequenceEqual(sizes) Then Exit Sub
+        ComboBox4.Items.Clear()
+        ComboBox8.Items.Clear()
+        For Each csa As Double In sizes
+            ComboBox4.Items.Add(csa)
+            ComboBox8.Items.Add(csa)
+        Next
+    End Sub
+
     ''' <summary>A frameless form is hidden until shown; once main docks it in a panel it shows
     ''' with that panel.</summary>
     Private Sub CircuitEditorBase_ParentChanged(sender As Object, e As EventArgs) Handles Me.ParentChanged
@@ -250,6 +266,7 @@ Public MustInherit Class CircuitEditorBase
             SetIndex(ComboBoxDepth, CInt(this.Cc1_index))
             SetIndex(ComboBoxCs, CInt(this.Cc2_index))
             ' The line and cpc conductor sizes, as the minimum sizes update (MinCableSizes) sets them.
+            FillSizes()
             ComboBox4.SelectedIndex = ComboBox4.Items.IndexOf(this.s1)
             ComboBox8.SelectedIndex = ComboBox8.Items.IndexOf(this.s2)
             Ib = this.Ib

@@ -51,12 +51,4 @@ Partial Module load_data_tables
         Return Nothing
     End Function
 
-    Friend Function load_tablesNEC_75_SINGLE_USA(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
-    Friend Function load_tablesNEC_90_SINGLE_USA(ByVal TABLES As Hashtable)
-        Return Nothing
-    End Function
-
 End Module

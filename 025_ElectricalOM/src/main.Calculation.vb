@@ -493,7 +493,13 @@ Partial Public Class main
         element.X1 = If(row.Count > 1, CDbl(row(1)), 0) * element.length / div
         ' A board's single-phase ways take the same conductor, as Part1 falls back to when none is set.
         If TypeOf element Is db Then element.R1_1ph = element.R1 : element.X1_1ph = element.X1
-        If ta IsNot Nothing AndAlso ta.ContainsKey(key) AndAlso IsNumeric(ta(key)) Then element.it = CDbl(ta(key))
+        If ta Is Nothing OrElse Not ta.ContainsKey(key) OrElse Not IsNumeric(ta(key)) Then Exit Sub
+        element.it = CDbl(ta(key))
+        ' Under NEC the limit of its terminals: the table's column for their temperature rating (NEC
+        ' tables, "/60", "/75"); at the conductor's own rating, or where the table has none, its it.
+        If element.Term_Nec Is Nothing Then Exit Sub
+        Dim term = ta(key & "/" & element.Term_Nec)
+        element.itTerm = If(IsNumeric(term) AndAlso CDbl(term) > 0, CDbl(term), element.it)
     End Sub
 
     ''' <summary>

@@ -80,11 +80,76 @@ Public Class CableTablesJobTests
                         If Invoke(dispatcher, "getTableOfCable", CStr(cable(t))) Is Nothing Then missing.Add(CStr(cable("code")) & " " & CStr(cable(t)))
                     Next
                 Next
-                ' Named in the README: the SWA ECC (SANS 1507) and NEC single-conductor tables, whose
-                ' form the callers don't tell, and the obsolete Imperial cable's, which no loader holds.
-                Dim named = {" SANS1507-3_", " SANS1507-4_", " NEC-USA-75-S_", " NEC-USA-90-S_", " Imperial_S_"}
+                ' Named in the README: the SWA ECC (SANS 1507) tables, whose form the callers don't
+                ' tell, and the obsolete Imperial cable's, which no loader holds.
+                Dim named = {" SANS1507-3_", " SANS1507-4_", " Imperial_S_"}
                 Dim unnamed = missing.Where(Function(m) Not named.Any(Function(n) m.Contains(n))).ToList()
                 Assert.True(unnamed.Count = 0, String.Join(vbLf, unnamed))
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Under NEC USA (chosen in the options) a new single-phase circuit takes the 75 °C single-conductor
+    ''' cable; in raceway (NEC500_1) its It is Table 310.16's, 25 A at 12 AWG. 10 AWG chosen in its
+    ''' editor gives 35 A and the voltage drop in the ratio of the sizes' resistances (3.9 to 6.6 Ω/km);
+    ''' back on 12 AWG, the import's auto-size step for the current takes the 32.5 A circuit up to 10 AWG.
+    ''' </summary>
+    <Fact>
+    Public Sub NecSingleConductorCircuitTakesItsRatingTable()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim first As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() first = OpenProject(), Nothing))
+                Dim regulation = Function(index As Integer) Answering(Of Global.ElectricalOM.OptionsNew)(
+                    Sub() Invoke(first, "ΡυθμίσειςToolStripMenuItem_Click", Member(first, "ΡυθμίσειςToolStripMenuItem"), EventArgs.Empty),
+                    Sub(f)
+                        Ctl(Of ComboBox)(f, "ComboBoxCoreReg").SelectedIndex = index
+                        Ctl(Of Button)(f, "OK_Button").PerformClick()
+                    End Sub)
+                ' The options as they were: NEC's defaults change others the options store.
+                Dim key = Functions.ValitadeRegistry()
+                Dim stored = key.GetValueNames().ToDictionary(Function(n) n, Function(n) key.GetValue(n))
+                texts.AddRange(regulation(2))
+                Try
+                    Dim net = BuildNetwork(texts)
+                    Dim circuit = net.SinglePhase
+                    Assert.Equal("NEC-USA-75-S", circuit.cable_code)
+                    circuit._MethodCode = "NEC500_1"
+                    circuit.s1 = USA_Functions.AWGtomm2(12)
+                    circuit.useCPD = False
+                    circuit.pf = 1
+                    circuit.watt = 32.5 * circuit.VoltsPhase
+                    texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                    Assert.Equal(25, circuit.it)
+                    Dim vd = circuit.VD_L1_CIRCUIT_REPORT
+
+                    net.Project.TreeView1.SelectedNode = circuit
+                    texts.AddRange(Answering(Of Form)(Sub() Invoke(net.Project, "ToolStripMenuItem2_Click", Member(net.Project, "ToolStripMenuItem2"), EventArgs.Empty), Nothing))
+                    Dim editor = net.Project.FinalCircuitEditor1
+                    editor.ComboBox4.SelectedItem = USA_Functions.AWGtomm2(10)
+                    texts.AddRange(Answering(Of Form)(Sub() editor.Button1.PerformClick(), Nothing))
+                    Assert.Equal(35, circuit.it)
+                    Assert.Equal(vd * 3.9 / 6.6, circuit.VD_L1_CIRCUIT_REPORT, 6)
+
+                    circuit.s1 = USA_Functions.AWGtomm2(12)
+                    texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                    Assert.Equal(32.5, circuit.Iz)
+                    ' The import's current step (its voltage-drop step follows it, with its own limit).
+                    texts.AddRange(Answering(Of Form)(Sub() Invoke(ProgramType("PDImportAutoSize"), "SizeCableForCurrent", circuit, net.Project), Nothing))
+                    Assert.Equal(USA_Functions.AWGtomm2(10), circuit.s1)
+                    Assert.Equal(35, circuit.it)
+                    Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+                Finally
+                    texts.AddRange(regulation(0))
+                    key = Functions.ValitadeRegistry()
+                    For Each n In key.GetValueNames().Except(stored.Keys)
+                        key.DeleteValue(n)
+                    Next
+                    For Each v In stored
+                        key.SetValue(v.Key, v.Value)
+                    Next
+                End Try
             End Sub)
     End Sub
 
