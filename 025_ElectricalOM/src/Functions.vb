@@ -26,6 +26,24 @@ Partial Module Functions
             Return FCLimit
         End If
     End Function
+
+    ''' <summary>
+    ''' The decimal separator numbers are read with (SYSTEM_SEPARATOR) and the one replaced by it
+    ''' (REPLACE_SEPARATOR) follow the culture the program runs in, decided as the Electrical2OMedition
+    ''' import decides them: by how 1.1 is written. The supply editor's typed numbers and the MobileEOM
+    ''' import's sizes take them.
+    ''' </summary>
+    Friend Sub SetDecimalSeparators()
+        Dim d As Double = 1.1
+        If d.ToString.Contains(".") Then
+            REPLACE_SEPARATOR = ","
+            SYSTEM_SEPARATOR = "."
+        Else
+            REPLACE_SEPARATOR = "."
+            SYSTEM_SEPARATOR = ","
+        End If
+    End Sub
+
     ''' <summary>
     ''' Returns 0 for any non-positive daily hours. Otherwise it gives kWh per year, rounded to 2
     ''' decimals. With no usable profile: 100 W for 5 h/day gives 100*5*365/1000 = 182.5.

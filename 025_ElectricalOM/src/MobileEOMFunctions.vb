@@ -1517,6 +1517,9 @@ Public Module MobileEOMFunctions
                     End If
                     Exit Sub
                 End Try
+                ' The sizes are read with the running culture's separator, whether or not the
+                ' supply editor has set it.
+                SetDecimalSeparators()
                 If Functions._MainForm.SplashScreenManager1.IsSplashFormVisible Then
                     Functions._MainForm.SplashScreenManager1.CloseWaitForm()
                 End If

@@ -6,7 +6,7 @@ Partial Public Class editsupply
     Private Sub editsupply_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         ElectricalOMCommon.Functions.DisableAutoSave = True
-        _setDecimalSeparators()
+        SetDecimalSeparators()
         ' load_flag stays 0 while values are copied into controls and becomes 1 only near the end
         ' of loading.
         load_flag = 0

@@ -14,22 +14,6 @@ Partial Class editsupply
         End If
     End Sub
 
-    ''' <summary>
-    ''' The decimal separator typed numbers take (SYSTEM_SEPARATOR) and the one TextBox_change
-    ''' replaces as a slip (REPLACE_SEPARATOR) follow the culture the program runs in, decided as the
-    ''' import decides them: by how 1.1 is written.
-    ''' </summary>
-    Private Shared Sub _setDecimalSeparators()
-        Dim d As Double = 1.1
-        If d.ToString.Contains(".") Then
-            REPLACE_SEPARATOR = ","
-            SYSTEM_SEPARATOR = "."
-        Else
-            REPLACE_SEPARATOR = "."
-            SYSTEM_SEPARATOR = ","
-        End If
-    End Sub
-
     Private Sub _info(text As String)
         MessageBox.Show(Me, text, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub

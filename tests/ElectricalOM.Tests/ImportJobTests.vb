@@ -101,7 +101,8 @@ Public Class ImportJobTests
 
     ' Export, MobileEOM, All of a project, then Import, MobileEOM of that file with a new empty
     ' project active: the new project is filled from the file with the supply, the board and its
-    ' two circuits, by their names, phases and kinds.
+    ' two circuits, by their names, phases, kinds and sizes (read in the program's culture); the
+    ' supply three-phase as the board (its phase code 6, L123).
     <Fact>
     Public Sub MobileEomExportImportedIntoANewProject()
         Ui.Run(
@@ -116,6 +117,10 @@ Public Class ImportJobTests
                 For Each c In {net.ThreePhase, net.SinglePhase}
                     c.RCDId = "ECAD3FECE84C455621CB6AC7"
                 Next
+                ' A circuit of 2.5 mm², and the separators the program starts with (no supply editor opened).
+                net.SinglePhase.s1 = 2.5
+                Dim start = GetType(Global.ElectricalOM.main).Assembly.GetType("ElectricalOM.Functions")
+                start.GetField("SYSTEM_SEPARATOR").SetValue(Nothing, ",") : start.GetField("REPLACE_SEPARATOR").SetValue(Nothing, ".")
                 Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
                 Dim board = CType(net.ThreePhase.Parent, db)
                 Dim file = NewFile(".MobileEOM")
@@ -132,6 +137,7 @@ Public Class ImportJobTests
 
                     Dim sup = Assert.IsType(Of supply)(Assert.Single(project.TreeView1.Nodes.Cast(Of TreeNode)()))
                     Assert.Equal(net.Supply.Text, sup.Text)
+                    Assert.Equal(net.Supply.type, sup.type)
                     Dim imported = Assert.IsType(Of db)(Assert.Single(sup.Nodes.Cast(Of TreeNode)()))
                     Assert.Equal(board.PlanPrefix, imported.PlanPrefix)
                     Assert.Equal(board.type, imported.type)
@@ -140,6 +146,7 @@ Public Class ImportJobTests
                     Assert.Equal({net.ThreePhase.PlanPrefix, net.SinglePhase.PlanPrefix}, circuits.Select(Function(c) c.PlanPrefix).ToArray())
                     Assert.Equal({element.cnPh3, element.cnPh1}, circuits.Select(Function(c) c.type).ToArray())
                     Assert.Equal({net.ThreePhase.kind, net.SinglePhase.kind}, circuits.Select(Function(c) c.kind).ToArray())
+                    Assert.Equal(2.5, circuits(1).s1)
                 Finally
                     MobileEOMFunctions.dicCableID_CPCTypes = Nothing
                     MobileEOMFunctions.dicCPCID_Description = Nothing
