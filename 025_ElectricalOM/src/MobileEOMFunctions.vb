@@ -1041,7 +1041,7 @@ Public Module MobileEOMFunctions
         supply_node.Text = "Supply"
         If Not exist AndAlso XMLNode.Element("Origin") IsNot Nothing AndAlso XMLNode.Element("Origin").Element("DB") IsNot Nothing Then
             supply_node.Text = CStr(XMLNode.Element("Origin").Attribute("Description"))
-            ' Phase "6" marks a DC origin.
+            ' Phase "6" (L123 in MobileEOMPhaseEnum, all three phases) marks a three-phase origin.
             If XMLNode.Element("Origin").Element("DB").Attribute("Phase").Value = "6" Then 'DC
                 supply_node.type = 3 : supply_node.SelectedImageIndex = 0 : supply_node.ImageIndex = 0
             Else : supply_node.type = 1 : supply_node.SelectedImageIndex = 1 : supply_node.ImageIndex = 1 : End If
