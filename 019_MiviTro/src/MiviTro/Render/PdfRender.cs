@@ -131,7 +131,8 @@ namespace RenderFormats
         }
         public override void DrawSolidPolygon(object sender, gPoints inpoints, PolygonType ptype)
         {
-            if (inpoints == null || inpoints.Count < 3 || !CanWrite) return;
+            // A fill of alpha 0 (a transparent solid fill) leaves the page as it is.
+            if (inpoints == null || inpoints.Count < 3 || !CanWrite || CurrentColor().A == 0) return;
             if (PolygonMode == PolygonModeEnum.LINES)
             {
                 SetStroke();
@@ -155,7 +156,7 @@ namespace RenderFormats
         }
         public override void DrawPolyPolygon(object sender, IList<gPoints> contours)
         {
-            if (contours == null || !CanWrite) return;
+            if (contours == null || !CanWrite || CurrentColor().A == 0) return;
             SetFill();
             bool any = false;
             foreach (gPoints c in contours)

@@ -44,7 +44,7 @@ namespace MiviTro.Professional.vdObjects
         string mPendingPatternName = null;
         vdBlock mHatchBlock = null;
         vdImageDef mHatchImage = null;
-        byte mSolid2dTransparency = 0;
+        byte mSolid2dTransparency = 255;
         vdRender.HatchingMethod mHatchMode = vdRender.HatchingMethod.Auto;
         double mBlockOffsetXdir = 1.0;
         double mBlockOffsetYdir = 1.0;
@@ -280,7 +280,7 @@ namespace MiviTro.Professional.vdObjects
             }
         }
 
-        [GlobalizedCategory("Hatch"), GlobalizedDisplayName("Solid2dTransparency"), GlobalizedDescription("Get/Set the transparency (0 opaque to 255) of a solid fill.")]
+        [GlobalizedCategory("Hatch"), GlobalizedDisplayName("Solid2dTransparency"), GlobalizedDescription("Get/Set the alpha (0 transparent to 255 opaque, the default) of a solid fill.")]
         public byte Solid2dTransparency
         {
             get { return mSolid2dTransparency; }
@@ -707,7 +707,7 @@ namespace MiviTro.Professional.vdObjects
             Color fill = mFillColor.SystemColor;
             if (fill.IsEmpty)
                 fill = render.PenStyle.color;
-            byte alpha = IsSolidFill ? (byte)(255 - mSolid2dTransparency) : (byte)255;
+            byte alpha = IsSolidFill ? mSolid2dTransparency : (byte)255;
             render.PushPenstyle(new vdGdiPenStyle(fill, alpha));
             status = hatch.Draw(Owner, render);
             render.PopPenstyle();
@@ -884,7 +884,7 @@ namespace MiviTro.Professional.vdObjects
                 serializer.Serialize(mHatchBlock, "HatchBlock");
             if (mHatchImage != null)
                 serializer.Serialize(mHatchImage, "HatchImage");
-            if (mSolid2dTransparency != 0)
+            if (mSolid2dTransparency != 255)
                 serializer.Serialize(mSolid2dTransparency, "Solid2dTransparency");
             serializer.Serialize(mHatchMode, "HatchMode");
             if (mBlockOffsetXdir != 1.0)
