@@ -40,9 +40,11 @@ Namespace VDFTypes
         Public _label_two_reduced As _reduced_label
         Public _orientation As Algo.Relative = Algo._bottom
         Public _absolute_orientation As Algo.Relative = Algo._bottom
-        Public _pen_vdcolor As New vdColor(Color.Black)
-        Public _label_one_pen_color As Color = Color.Black
-        Public _label_two_pen_color As Color = Color.Black
+        ''' <summary>The figure's pen: the foreground colour (white on the black drawing area, black on paper) unless coloured.</summary>
+        Public _pen_vdcolor As New vdColor()
+        ''' <summary>The labels' pens; empty for the foreground colour.</summary>
+        Public _label_one_pen_color As Color
+        Public _label_two_pen_color As Color
         <NonSerialized()> Public _outer_ecs As New Matrix()
         <NonSerialized()> Public _last_ecs As Matrix
         <NonSerialized()> Public _last_self As Boolean
@@ -118,7 +120,8 @@ Namespace VDFTypes
             Transformby(Serialization._deserialize_matrix(info.GetString("_ecs_matrix")))
             _orientation = CType(info.GetValue("_orientation", GetType(Algo.Relative)), Algo.Relative)
             _absolute_orientation = CType(info.GetValue("_absolute_orientation", GetType(Algo.Relative)), Algo.Relative)
-            _pen_vdcolor = New vdColor(CType(info.GetValue("_pen_color", GetType(Color)), Color))
+            Dim _pen_color = CType(info.GetValue("_pen_color", GetType(Color)), Color)
+            _pen_vdcolor = If(_pen_color.IsEmpty, New vdColor(), New vdColor(_pen_color))
             _label_one_pen_color = CType(info.GetValue("_label_one_pen_color", GetType(Color)), Color)
             _label_two_pen_color = CType(info.GetValue("_label_two_pen_color", GetType(Color)), Color)
             _label_matrix = Serialization._deserialize_matrix(info.GetString("_label_matrix"))
@@ -163,7 +166,7 @@ Namespace VDFTypes
             info.AddValue("_ecs_matrix", Serialization._serialize_matrix(ECSMatrix))
             info.AddValue("_orientation", _orientation)
             info.AddValue("_absolute_orientation", _absolute_orientation)
-            info.AddValue("_pen_color", _pen_vdcolor.SystemColor)
+            info.AddValue("_pen_color", If(_pen_vdcolor.IsForGround, Color.Empty, _pen_vdcolor.SystemColor))
             info.AddValue("_label_one_pen_color", _label_one_pen_color)
             info.AddValue("_label_two_pen_color", _label_two_pen_color)
             info.AddValue("_label_matrix", Serialization._serialize_matrix(_label_matrix))
@@ -485,7 +488,7 @@ Namespace VDFTypes
             l.setDocumentDefaults()
             l.TextString = label
             l.Height = Math.Max(_label_pen_scale, 0.1) * 0.25
-            l.PenColor = New vdColor(c)
+            l.PenColor = If(c.IsEmpty, New vdColor(), New vdColor(c))
             Return l
         End Function
 
