@@ -36,12 +36,12 @@ Public Class FrontViewTests
             Sub()
                 Dim host As New TestMain
                 Dim root = host.Open()
-                Dim sb As db = Nothing
-                SchematicJobTests.BuildNetwork(root, sb)
+                ' The board on a supply, as the project window's insert items put it.
+                Dim s = root._create_new_supply_from_scratch(3)
                 Dim id = root.DisableRedraw()
                 Dim board As New db With {.Text = "DB1", .isSwitchboard = False, .type = 3, .useCPD = False,
                                           .useIncomerSC = False, .useIncomerEarth = False, .use_isolating_switch = False, ._ways_value = 3}
-                sb.Nodes.Add(board)
+                s.Nodes.Add(board)
                 For Each ph In {1, 3, 1}
                     board.Nodes.Add(New element With {.Text = "C" & board.Nodes.Count + 1, .type = ph, .useCPD = True, .kind = If(ph = 3, MotorKind, ProgramData.LightingKind)})
                 Next

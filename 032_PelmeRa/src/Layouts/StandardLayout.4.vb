@@ -21,14 +21,14 @@ Namespace Layouts
         Inherits BasicLayout(Of SourceType)
 
 #Region "connect/disconnect events"
-        Public Overridable Sub _connect_handlers()
+        Public Overrides Sub _connect_handlers()
             MyBase._connect_handlers()
             ' _source must be a FeederOM; this cast throws otherwise. Keep in step with the
             ' RemoveHandler below.
             AddHandler DirectCast(_source, FeederOM).Repositioned, AddressOf _ways_repositioned_handler
         End Sub
 
-        Public Overridable Sub _disconnect_handlers()
+        Public Overrides Sub _disconnect_handlers()
             MyBase._disconnect_handlers()
             RemoveHandler DirectCast(_source, FeederOM).Repositioned, AddressOf _ways_repositioned_handler
         End Sub
