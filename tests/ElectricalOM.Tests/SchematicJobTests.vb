@@ -311,13 +311,17 @@ Public Class SchematicJobTests
             End Sub)
     End Sub
 
-    ''' <summary>Print page: the shown page is written to a PDF with its labels and previewed.</summary>
+    ''' <summary>Print page: the shown page is written to a PDF with its labels and previewed, the circuits side by side drawn as lines.</summary>
     <Fact>
     Public Sub PrintPagePreviewsThePage()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
-                Dim project = BuildNetwork(texts).Project
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                ' The circuits stand side by side under the board's bar, each on its own ways.
+                Dim midX = Function(c As element) CType(c.Tag, PelmeRa.Primitives.CircuitOM).BoundingBox.MidPoint.x
+                Assert.True(Math.Abs(midX(net.ThreePhase) - midX(net.SinglePhase)) > 1, "the circuits stand at x " & midX(net.ThreePhase) & " and " & midX(net.SinglePhase))
                 Dim file As String = Nothing
                 texts.AddRange(Answering(Of ReportViewerPdf)(
                     Sub() Invoke(project, "ToolStripButtonPrintPage_Click", Member(project, "ToolStripButtonPrintPage"), EventArgs.Empty),
@@ -333,6 +337,18 @@ Public Class SchematicJobTests
                     Dim text = p.StandardOutput.ReadToEnd()
                     Assert.Contains("TN-C-S 400/230V 50Hz", text)
                     Assert.Contains("MCB C 3P", text)
+                End Using
+                ' The network prints as lines: its symbols' fills are transparent, no solid areas under the labels.
+                Dim png = IO.Path.ChangeExtension(file, Nothing)
+                Process.Start("pdftoppm", "-png -r 30 -singlefile """ & file & """ """ & png & """").WaitForExit()
+                Dim dark = 0
+                Using page As New Bitmap(png & ".png")
+                    For x = 0 To page.Width - 1
+                        For y = 0 To page.Height - 1
+                            If page.GetPixel(x, y).GetBrightness() < 0.5 Then dark += 1
+                        Next
+                    Next
+                    Assert.True(dark < page.Width * page.Height / 50, "dark pixels: " & dark & " of " & page.Width * page.Height)
                 End Using
             End Sub)
     End Sub

@@ -31,6 +31,19 @@ Public Class SchematicJobTests
         Return CType(node.ExtendedTag, Primitives.CircuitOM).BoundingBox
     End Function
 
+    ''' <summary>The symbol names a figure and its parts ask for that the drawing draws with another block (General) or none.</summary>
+    Friend Shared Sub MissingSymbols(f As MiviTro.Professional.vdPrimaries.vdFigure, missing As List(Of String))
+        Dim symbol = TryCast(f, VDFTypes.CustomFigure)
+        If symbol IsNot Nothing AndAlso (symbol._insert.Block Is Nothing OrElse Not String.Equals(symbol._insert.Block.Name, symbol._kind, StringComparison.OrdinalIgnoreCase)) Then missing.Add(symbol._kind)
+        Dim shape = TryCast(f, MiviTro.Professional.vdPrimaries.vdShape)
+        If shape Is Nothing Then Return
+        Dim parts As New MiviTro.Professional.vdCollections.vdEntities
+        shape.FillShapeEntities(parts)
+        For Each part As MiviTro.Professional.vdPrimaries.vdFigure In parts
+            MissingSymbols(part, missing)
+        Next
+    End Sub
+
     <Fact>
     Sub NetworkIsDrawnByTheAutoLayout()
         Ui.Run(
@@ -53,6 +66,28 @@ Public Class SchematicJobTests
                     Assert.True(b.Min.x >= supplyFigure.BoundingBox.Max.x OrElse b.Max.y <= supplyFigure.BoundingBox.Min.y OrElse b.Min.y >= supplyFigure.BoundingBox.Max.y,
                                 fc.Text & " overlaps the supply symbol: " & b.Min.ToString() & " / " & b.Max.ToString())
                 Next
+                ' Every figure finds its symbol in the shipped library: none falls back to the General box.
+                Dim missing As New List(Of String)
+                For Each f In figures
+                    MissingSymbols(f, missing)
+                Next
+                Assert.Empty(missing)
+                ' On the black drawing area the symbols show as lines in the foreground colour, their fills transparent.
+                Dim place = root._doc.Model.Entities.GetBoundingBox(True, True)
+                Dim pixels As New List(Of Integer)
+                Using bmp As New Bitmap(300, 300)
+                    Using gr = Graphics.FromImage(bmp)
+                        root._doc.Model.RenderToGraphics(gr, place, bmp.Width, bmp.Height)
+                    End Using
+                    For x = 0 To bmp.Width - 1
+                        For y = 0 To bmp.Height - 1
+                            pixels.Add(bmp.GetPixel(x, y).ToArgb())
+                        Next
+                    Next
+                End Using
+                Dim background = pixels.GroupBy(Function(p) p).OrderByDescending(Function(g) g.Count()).First().Key
+                Dim lit = pixels.Where(Function(p) p <> background).Count()
+                Assert.True(lit > 300 AndAlso lit < pixels.Count / 10, "drawn pixels: " & lit & " on " & Color.FromArgb(background).ToString())
             End Sub)
     End Sub
 End Class
