@@ -39,6 +39,14 @@ namespace Engine.Satellites.Tests
                     doc.Model.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(100, 50, 0)));
                     doc.ZoomExtents();
                     Application.DoEvents();
+                    // Drawn at one size, resized, then the mouse moves over the drawing before it repaints:
+                    // the status bar measures the coordinates with the render's graphics (no GDI+ error).
+                    Control view = doc.ActiveLayOut.ActiveActionRender.control;
+                    form.Size = new System.Drawing.Size(640, 480);
+                    view.Refresh();
+                    form.Size = new System.Drawing.Size(800, 600);
+                    Cursor.Position = view.PointToScreen(new System.Drawing.Point(view.Width / 2, view.Height / 2));
+                    doc.ActiveLayOut.MouseMove(view, new MouseEventArgs(MouseButtons.None, 0, view.Width / 2, view.Height / 2, 0));
 
                     Assert.True(framed.CommandLine.LoadCommands(folder + Path.DirectorySeparatorChar, "Commands.txt"));
                     Assert.True(framed.CommandLine.ExecuteCommand("hi"));

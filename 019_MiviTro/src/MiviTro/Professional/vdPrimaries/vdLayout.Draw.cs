@@ -107,6 +107,12 @@ namespace MiviTro.Professional.vdPrimaries
                 Document.RaiseGenericError("vdLayout.Draw", ex.Message);
             }
             render.EndDraw();
+            // The graphics and bitmap set for this draw are not kept: the graphics context
+            // recreates its surfaces on a resize, and later draws ask it for the current ones.
+            if (graphics != null)
+                render.graphics = null;
+            if (memoryBitmap != null)
+                render.MemoryBitmap = null;
             if (status != vdRender.DrawStatus.Break)
                 status = render.StatusDraw;
             return status;
