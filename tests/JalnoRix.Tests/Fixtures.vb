@@ -74,6 +74,11 @@ Public Class TestMain
     Public Reportview1 As New TestReportViewer
     Public FinalCircuitEditorForGrid As New TestCircuitEditor
     Public __schematics_control As New TestSchematics
+    Public ReadOnly Property _schematics_control As TestSchematics
+        Get
+            Return __schematics_control
+        End Get
+    End Property
     Public TreeView1 As New TreeView
     Public BypasCircuitDetails As Boolean
     Public Calculated As Integer

@@ -286,21 +286,40 @@ Partial Public Class PlanTests
             End Sub)
     End Sub
 
-    ' Print makes a PDF of the chosen page on its paper size and shows it in the report viewer.
+    ' Print makes a PDF of the chosen page on its paper size and shows it in the report viewer; the
+    ' page's frame (Insert / Update frame, at the point the user picks) gives the page's print window
+    ' and prints its title block with the project's details.
     <Fact>
     Public Sub PrintMakesAPdfOfThePageForTheReportViewer()
         Ui.Run(
             Sub()
                 Using host As New Form With {.Width = 1100, .Height = 750}
                     Dim viewer As New TestReportViewer
-                    Dim p = NewPlan(host, viewer:=viewer)
+                    Dim main As New TestMain
+                    Dim p = NewPlan(host, main:=main, viewer:=viewer)
+                    ProjectKnown(main)
                     AddSymbol(p.ActiveDoc, "Lamp", 0)
+                    Dim tree = p.LayersTree1.TreeView1
+                    tree.SelectedNode = tree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Tag Is p.ActiveDoc.ActiveLayer)
+                    AddHandler p.ActiveDoc.OnActionJobLoop, Sub(sender As Object, action As Object, ByRef cancel As Boolean)
+                                                                p.ActiveDoc.SendCommandActionString("30,0")
+                                                            End Sub
+                    Click(Find(Of Button)(p, "ButtonInsertFrame"))
+                    ' A4 landscape at 1:100 in metres (its margin's corner points give the box), the page's right edge
+                    ' 1.2 m right of the picked point.
+                    Dim frame = p.LayersTree1.FindFrameInsert(p.ActiveDoc.ActiveLayer)
+                    Assert.Equal(29.7, frame.BoundingBox.Width, 1)
+                    Assert.Equal(21.0, frame.BoundingBox.Height, 1)
+                    Assert.Equal(31.2, frame.BoundingBox.Max.x, 1)
                     Dim shown = ShownReport(Sub() Item(Of ToolStripButton)(p, "ToolStripButtonPrint").PerformClick())
                     Assert.NotNull(shown)
                     Assert.True(viewer._actualSize)
                     Assert.Equal(".pdf", Path.GetExtension(shown))
                     Assert.StartsWith("%PDF", IO.File.ReadAllText(shown).Substring(0, 4))
-                    IO.File.Delete(shown)
+                    Dim words = PdfWords(shown)
+                    Assert.Contains("title...", words)
+                    Assert.Contains("Client...", words)
+                    Assert.Contains(Date.Today.ToShortDateString(), words)
                 End Using
             End Sub)
     End Sub
