@@ -311,13 +311,14 @@ Public Class SchematicJobTests
             End Sub)
     End Sub
 
-    ''' <summary>Print page: the shown page is written to a PDF with its labels and previewed.</summary>
+    ''' <summary>Print page: the shown page is written to a PDF with its labels and, with the Frame button on, its frame's title block, and previewed.</summary>
     <Fact>
     Public Sub PrintPagePreviewsThePage()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
                 Dim project = BuildNetwork(texts).Project
+                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripButton)(project, "ToolStripButtonShowFrame").PerformClick(), Nothing))
                 Dim file As String = Nothing
                 texts.AddRange(Answering(Of ReportViewerPdf)(
                     Sub() Invoke(project, "ToolStripButtonPrintPage_Click", Member(project, "ToolStripButtonPrintPage"), EventArgs.Empty),
@@ -333,6 +334,8 @@ Public Class SchematicJobTests
                     Dim text = p.StandardOutput.ReadToEnd()
                     Assert.Contains("TN-C-S 400/230V 50Hz", text)
                     Assert.Contains("MCB C 3P", text)
+                    Assert.Contains("Client...", text)
+                    Assert.Contains(Date.Today.ToShortDateString(), text)
                 End Using
             End Sub)
     End Sub
