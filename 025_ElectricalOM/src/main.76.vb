@@ -267,7 +267,9 @@ Partial Public Class main
                                 bl = CType(bl.Clone(_schematics_control.ActiveDoc), MiviTro.Professional.vdPrimaries.vdBlock)
                                 _schematics_control.ActiveDoc.Blocks.Add(bl)
                                 _f._blockName = bl.Name
+                                _schematics_control.ActiveDoc.Model.Entities.RemoveItem(_f._frame_figure)
                                 _f._frame_figure = New MiviTro.Professional.vdFigures.vdInsert(_schematics_control.ActiveDoc, bl, New MiviTro.Geometry.gPoint(_f._frame_xpoint, _f._frame_ypoint), 0, 0.25, 0.25, 1)
+                                _schematics_control.ActiveDoc.Model.Entities.AddItem(_f._frame_figure)
                                 _schematics_control._ptr_root._apply_frame_title_block_scale(_schematics_control.ActiveDoc.ActiveLayer)
                                 isSave = "*"
                                 ' Zooming after layer selection is suppressed while the label and

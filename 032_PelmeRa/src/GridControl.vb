@@ -143,6 +143,8 @@ Public Class Frame
         ' The frame stays hidden until it is shown, matching _show_frame defaulting to False.
         _frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
         _frame_figure.Update()
+        ' Among the drawing's figures, on its page, so the page shows and prints it when it is on.
+        l.Document.Model.Entities.AddItem(_frame_figure)
     End Sub
 
     Public Sub New(_cp As Frame)

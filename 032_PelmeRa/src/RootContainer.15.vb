@@ -85,6 +85,7 @@ Partial Public Class RootContainer
                 Else
                     _frame._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
                 End If
+                _doc.Model.Entities.AddItem(_frame._frame_figure)
             Next
             ' The dictionary is set to Nothing, so a second call skips the rebuild.
             _numbered_frames_dictionary.Clear()

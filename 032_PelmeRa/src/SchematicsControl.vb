@@ -306,14 +306,12 @@ Partial Public Class SchematicsControl
         _frame._frame_ypoint = _to.y
     End Sub
 
-    ''' <summary>The shown page's frame, when it is on, is drawn after the page's figures (on
-    ''' screen and in print); on screen with its hover or selection outline.</summary>
+    ''' <summary>On screen, the shown page's frame, when it is on, gets its hover or selection
+    ''' outline after the page's figures are drawn.</summary>
     Private Sub ActiveDoc_OnDrawAfter(sender As Object, render As vdRender) Handles ActiveDoc.OnDrawAfter
         Dim _frame As Frame = Nothing
-        If Root Is Nothing OrElse Root._active_layer Is Nothing OrElse Not Root._layers_frames_dictionary.TryGetValue(Root._active_layer, _frame) Then Return
-        If _frame Is Nothing OrElse _frame._frame_figure Is Nothing OrElse Not _frame._show_frame Then Return
-        _frame._frame_figure.Draw(render)
-        If Not isPrinting(render) Then _draw_frame_selection(render, _frame, getPageBox())
+        If isPrinting(render) OrElse Root Is Nothing OrElse Root._active_layer Is Nothing OrElse Not Root._layers_frames_dictionary.TryGetValue(Root._active_layer, _frame) Then Return
+        If _frame IsNot Nothing AndAlso _frame._frame_figure IsNot Nothing AndAlso _frame._show_frame Then _draw_frame_selection(render, _frame, getPageBox())
     End Sub
 
     ''' <summary>Draw the hover highlight of the frame, or the selection

@@ -316,10 +316,13 @@ Partial Public Class PlanTests
                     Assert.True(viewer._actualSize)
                     Assert.Equal(".pdf", Path.GetExtension(shown))
                     Assert.StartsWith("%PDF", IO.File.ReadAllText(shown).Substring(0, 4))
-                    Dim words = PdfWords(shown)
-                    Assert.Contains("title...", words)
-                    Assert.Contains("Client...", words)
-                    Assert.Contains(Date.Today.ToShortDateString(), words)
+                    Using pdftotext = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & shown & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                        Dim text = pdftotext.StandardOutput.ReadToEnd()
+                        Assert.Contains("Project title...", text)
+                        Assert.Contains("Client...", text)
+                        Assert.Contains(Date.Today.ToShortDateString(), text)
+                    End Using
+                    IO.File.Delete(shown)
                 End Using
             End Sub)
     End Sub

@@ -546,8 +546,6 @@ namespace MiviTro.Professional.vdObjects
             if (mClipBox != null && !mClipBox.IsEmpty)
                 render.PushClipPerigram(new MiviTro.Geometry.Matrix(), mClipBox.TogPoints(), MiviTro.Geometry.GpcWrapper.ClippingOperation.Intersection);
             vdRender.DrawStatus st = vdEntities.DrawScene(mLayout.Document, null, null, mLayout.Entities, render, false);
-            // As on screen, what the document's handlers draw after the figures is printed too.
-            if (st != vdRender.DrawStatus.Break) mLayout.Document.RaiseOnDrawAfter(render);
             if (mClipBox != null && !mClipBox.IsEmpty) render.PopClipPerigram();
             render.EndDraw();
             return st != vdRender.DrawStatus.Break;
