@@ -306,6 +306,14 @@ Partial Public Class SchematicsControl
         _frame._frame_ypoint = _to.y
     End Sub
 
+    ''' <summary>On screen, the shown page's frame, when it is on, gets its hover or selection
+    ''' outline after the page's figures are drawn.</summary>
+    Private Sub ActiveDoc_OnDrawAfter(sender As Object, render As vdRender) Handles ActiveDoc.OnDrawAfter
+        Dim _frame As Frame = Nothing
+        If isPrinting(render) OrElse Root Is Nothing OrElse Root._active_layer Is Nothing OrElse Not Root._layers_frames_dictionary.TryGetValue(Root._active_layer, _frame) Then Return
+        If _frame IsNot Nothing AndAlso _frame._frame_figure IsNot Nothing AndAlso _frame._show_frame Then _draw_frame_selection(render, _frame, getPageBox())
+    End Sub
+
     ''' <summary>Draw the hover highlight of the frame, or the selection
     ''' outline with its grip square.</summary>
     Private Sub _draw_frame_selection(render As vdRender, _frame As Frame, pb As Box)

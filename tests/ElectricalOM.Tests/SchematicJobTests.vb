@@ -311,7 +311,7 @@ Public Class SchematicJobTests
             End Sub)
     End Sub
 
-    ''' <summary>Print page: the shown page is written to a PDF with its labels and previewed, the circuits side by side drawn as lines.</summary>
+    ''' <summary>Print page: the shown page is written to a PDF with its labels and, with the Frame button on, its frame's title block, and previewed, the circuits side by side drawn as lines.</summary>
     <Fact>
     Public Sub PrintPagePreviewsThePage()
         Ui.Run(
@@ -322,6 +322,7 @@ Public Class SchematicJobTests
                 ' The circuits stand side by side under the board's bar, each on its own ways.
                 Dim midX = Function(c As element) CType(c.Tag, PelmeRa.Primitives.CircuitOM).BoundingBox.MidPoint.x
                 Assert.True(Math.Abs(midX(net.ThreePhase) - midX(net.SinglePhase)) > 1, "the circuits stand at x " & midX(net.ThreePhase) & " and " & midX(net.SinglePhase))
+                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of ToolStripButton)(project, "ToolStripButtonShowFrame").PerformClick(), Nothing))
                 Dim file As String = Nothing
                 texts.AddRange(Answering(Of ReportViewerPdf)(
                     Sub() Invoke(project, "ToolStripButtonPrintPage_Click", Member(project, "ToolStripButtonPrintPage"), EventArgs.Empty),
@@ -337,6 +338,8 @@ Public Class SchematicJobTests
                     Dim text = p.StandardOutput.ReadToEnd()
                     Assert.Contains("TN-C-S 400/230V 50Hz", text)
                     Assert.Contains("MCB C 3P", text)
+                    Assert.Contains("Client...", text)
+                    Assert.Contains(Date.Today.ToShortDateString(), text)
                 End Using
                 ' The network prints as lines: its symbols' fills are transparent, no solid areas under the labels.
                 Dim png = IO.Path.ChangeExtension(file, Nothing)
