@@ -653,6 +653,16 @@ Partial Public Module Electrical2OMeditionFunctions
         Return 0
     End Function
 
+    ''' <summary>
+    ''' The thermal insulation factor Ci for getCiLengthMM's lengths (BS 7671 Table 52.2: a cable
+    ''' in thermal insulation for 50, 100, 200 and 400 mm, and 0.5 for 500 mm or more). Any other
+    ''' index gives 1.
+    ''' </summary>
+    Public Function getCiFromCi_index(ci_index As Integer) As Double
+        Dim values = {1, 0.88, 0.78, 0.63, 0.51, 0.5}
+        Return If(ci_index >= 0 AndAlso ci_index < values.Length, values(ci_index), 1)
+    End Function
+
     Private ambient_temps() As Integer = {10, 15, 20, 25, 30, 35, 40, 45, 50, 55, 60, 65, 70, 75, 80, 85, 90, 95}
 
     Public Function getAmbientTempFromCaIndex(ca As Double, ca_index As Integer, isBasbar As Boolean, standard As String, normal_temp As Double, Optional inGround As Boolean = False, Optional method As Integer = 0) As Integer

@@ -34,6 +34,8 @@ Public MustInherit Class CircuitEditorBase
     ''' only then does Apply write the cable, so a cable outside the listed filter stays.</summary>
     Private cableChanged As Boolean
     Private loadedParallel As Decimal
+    ''' <summary>The ambient, Ci, depth and Cc1, soil resistivity and Cc2 chosen since the load.</summary>
+    Private ReadOnly chosenFactors As New Dictionary(Of String, Double)
 
     Private _this As ElectricalOMCommon.element
     Public Property this As ElectricalOMCommon.element
@@ -154,12 +156,11 @@ Public MustInherit Class CircuitEditorBase
         AddRow(TabPage3, "Ci", ComboBoxCi)
         AddRow(TabPage3, "Cs", ComboBoxCs)
         AddRow(TabPage3, "Depth", ComboBoxDepth)
-        AddRow(TabPage3, "", CheckBox10)
         AddRow(TabPage3, "", CheckBoxIsRun70)
-        AddRow(TabPage3, "Correction factors", NumericUpDown4)
-        AddRow(TabPage3, "", NumericUpDown5)
         AddRow(TabPage3, "Ambient temperature (°C)", ComboBox7)
+        AddRow(TabPage3, "Ca", NumericUpDown4)
         AddRow(TabPage3, "Grouped circuits", ComboBox6)
+        AddRow(TabPage3, "Cg", NumericUpDown5)
         For i As Integer = 0 To 2
             ComboboxCableScheme.Items.Add(CStr(i))
         Next
@@ -247,8 +248,14 @@ Public MustInherit Class CircuitEditorBase
             SetIndex(ComboBox7, this.Ca_index)
             SetIndex(ComboBoxCi, this.Ci_index)
             SetIndex(ComboBox6, this.Cg_index)
-            SetIndex(ComboBoxDepth, CInt(this.Cc1_index))
-            SetIndex(ComboBoxCs, CInt(this.Cc2_index))
+            ' The depth and the soil's resistivity are listed by value (Cc1Value, Cc2Value, else the
+            ' standard's table entry at Cc1_index, Cc2_index).
+            Dim m As Integer = If(ChosenMethod() Is Nothing, this.InstallMethodNum, CInt(ChosenMethod()("method")))
+            ComboBoxDepth.SelectedIndex = ComboBoxDepth.Items.IndexOf(getDepthFromCc1_index(this, CInt(this.Cc1_index), m))
+            ComboBoxCs.SelectedIndex = ComboBoxCs.Items.IndexOf(getSoilResistivityFromCc2_index(this, CInt(this.Cc2_index), m))
+            NumericUpDown4.Value = CDec(Math.Max(0, Math.Min(10, this.Ca)))
+            NumericUpDown5.Value = CDec(Math.Max(0, Math.Min(10, this.Cg)))
+            chosenFactors.Clear()
             ' The line and cpc conductor sizes, as the minimum sizes update (MinCableSizes) sets them.
             ComboBox4.SelectedIndex = ComboBox4.Items.IndexOf(this.s1)
             ComboBox8.SelectedIndex = ComboBox8.Items.IndexOf(this.s2)
@@ -272,8 +279,7 @@ Public MustInherit Class CircuitEditorBase
     ''' category chosen (0: all).</summary>
     Private Sub FillMethods(category As Integer)
         Dim table As Hashtable = Nothing
-        Dim code As String = this.cable_code
-        If cableChanged AndAlso ComboBox3.SelectedIndex >= 0 AndAlso ComboBox3.SelectedIndex < cableIndexes.Count Then code = CStr(cables(cableIndexes(ComboBox3.SelectedIndex)).Item("code"))
+        Dim code As String = ChosenCableCode()
         For Each key As Object In cables.Keys
             If CStr(cables(key)("code")) = code Then table = cables(key) : Exit For
         Next
@@ -354,7 +360,13 @@ Public MustInherit Class CircuitEditorBase
             If NumericUpDown1.Value <> loadedParallel Then this.ParallelCables = CInt(NumericUpDown1.Value)
             If ComboboxCableScheme.SelectedIndex >= 0 Then this.CableDisplayShceme = ComboboxCableScheme.SelectedIndex
             If cableChanged AndAlso ComboBox3.SelectedIndex >= 0 AndAlso ComboBox3.SelectedIndex < cableIndexes.Count Then
-                this.cable_code = CStr(cables(cableIndexes(ComboBox3.SelectedIndex)).Item("code"))
+                ' The cable as the imports set it: its code, the actual code and index the grids and
+                ' the method selector read, its short description and its cores.
+                this.cable = CInt(cableIndexes(ComboBox3.SelectedIndex))
+                this.cable_code = CStr(cables(this.cable).Item("code"))
+                this.CableActualCode = this.cable_code
+                this._CableShortDiscription = getCableShortDescription(this.cable)
+                this.cable_core = If(CStr(cables(this.cable)("core")) = "S", 0, 1)
             End If
             If ComboBox2.SelectedIndex >= 0 AndAlso ComboBox2.SelectedIndex < MethodCodes.Count Then this.install_method_code = MethodCodes(ComboBox2.SelectedIndex)
             If InstallationSettingsCombo.SelectedItem IsNot Nothing Then this.InstallationSetting = CStr(InstallationSettingsCombo.SelectedItem)
@@ -364,8 +376,13 @@ Public MustInherit Class CircuitEditorBase
             If ComboBox7.SelectedIndex >= 0 Then this.Ca_index = ComboBox7.SelectedIndex
             If ComboBoxCi.SelectedIndex >= 0 Then this.Ci_index = ComboBoxCi.SelectedIndex
             If ComboBox6.SelectedIndex >= 0 Then this.Cg_index = ComboBox6.SelectedIndex
-            If ComboBoxDepth.SelectedIndex >= 0 Then this.Cc1_index = ComboBoxDepth.SelectedIndex
-            If ComboBoxCs.SelectedIndex >= 0 Then this.Cc2_index = ComboBoxCs.SelectedIndex
+            this.Ca = NumericUpDown4.Value
+            this.Cg = NumericUpDown5.Value
+            If chosenFactors.ContainsKey("ambient") Then this.AmpientTemp = CInt(chosenFactors("ambient"))
+            If chosenFactors.ContainsKey("Ci") Then this.Ci = chosenFactors("Ci")
+            If chosenFactors.ContainsKey("Cc1") Then this.Cc1Value = chosenFactors("depth") : this.Cc1 = chosenFactors("Cc1")
+            If chosenFactors.ContainsKey("Cc2") Then this.Cc2Value = chosenFactors("soil") : this.Cc2 = chosenFactors("Cc2")
+            chosenFactors.Clear()
             If ComboBox4.SelectedItem IsNot Nothing Then this.s1 = CDbl(ComboBox4.SelectedItem)
             If ComboBox8.SelectedItem IsNot Nothing Then this.s2 = CDbl(ComboBox8.SelectedItem)
             ApplyOwn()
@@ -402,7 +419,7 @@ Public MustInherit Class CircuitEditorBase
         End Try
     End Function
 
-    Private Sub AnyChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged, TextBoxPrefix.TextChanged, TextBoxCableID.TextChanged, TextBox4.TextChanged, TextBoxCc.TextChanged, CheckBoxIsActive.CheckedChanged, CheckBoxIsRun70.CheckedChanged, UseRcdBtn.CheckedChanged, CheckBox12.CheckedChanged, ComboboxCableScheme.SelectedIndexChanged, NumericUpDown1.ValueChanged, ComboBox7.SelectedIndexChanged, ComboBoxCi.SelectedIndexChanged, ComboBox6.SelectedIndexChanged, ComboBoxDepth.SelectedIndexChanged, ComboBoxCs.SelectedIndexChanged, ComboBox4.SelectedIndexChanged, ComboBox8.SelectedIndexChanged, ComboBox2.SelectedIndexChanged, InstallationSettingsCombo.SelectedIndexChanged, ComboBox17.SelectedIndexChanged, ComboBox18.SelectedIndexChanged, ComboBox19.SelectedIndexChanged, ConduitSizes.SelectedIndexChanged
+    Private Sub AnyChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged, TextBoxPrefix.TextChanged, TextBoxCableID.TextChanged, TextBox4.TextChanged, TextBoxCc.TextChanged, CheckBoxIsActive.CheckedChanged, CheckBoxIsRun70.CheckedChanged, UseRcdBtn.CheckedChanged, CheckBox12.CheckedChanged, ComboboxCableScheme.SelectedIndexChanged, NumericUpDown1.ValueChanged, ComboBox7.SelectedIndexChanged, ComboBoxCi.SelectedIndexChanged, ComboBox6.SelectedIndexChanged, ComboBoxDepth.SelectedIndexChanged, ComboBoxCs.SelectedIndexChanged, ComboBox4.SelectedIndexChanged, ComboBox8.SelectedIndexChanged, ComboBox2.SelectedIndexChanged, InstallationSettingsCombo.SelectedIndexChanged, ComboBox17.SelectedIndexChanged, ComboBox18.SelectedIndexChanged, ComboBox19.SelectedIndexChanged, ConduitSizes.SelectedIndexChanged, NumericUpDown4.ValueChanged, NumericUpDown5.ValueChanged
         MarkChanged()
     End Sub
 
@@ -419,6 +436,89 @@ Public MustInherit Class CircuitEditorBase
         ComboBox2.SelectedIndex = MethodCodes.FindIndex(Function(k) Object.Equals(methods(k)("info_code"), info))
         flag_load = prevLoad
         MarkChanged()
+    End Sub
+
+    ''' <summary>The code of the cable chosen here (the element's own until the cable row is changed).</summary>
+    Private Function ChosenCableCode() As String
+        If cableChanged AndAlso ComboBox3.SelectedIndex >= 0 AndAlso ComboBox3.SelectedIndex < cableIndexes.Count Then Return CStr(cables(cableIndexes(ComboBox3.SelectedIndex)).Item("code"))
+        Return this.cable_code
+    End Function
+
+    ''' <summary>The entry in methods of the method chosen here, else of the element's (Nothing when none).</summary>
+    Private Function ChosenMethod() As Hashtable
+        Dim key As String = If(ComboBox2.SelectedIndex >= 0 AndAlso ComboBox2.SelectedIndex < MethodCodes.Count, MethodCodes(ComboBox2.SelectedIndex), this.MethodCode)
+        Return If(key IsNot Nothing AndAlso methods.ContainsKey(key), CType(methods(key), Hashtable), Nothing)
+    End Function
+
+    ''' <summary>
+    ''' A correction-factor choice turned into the factor the calculation multiplies, for the
+    ''' cable and the method chosen: Ca and Cg go to their boxes, the others wait in chosenFactors;
+    ''' Apply writes them. The ambient factor is the cable standard's own, from the cable's
+    ''' normal temperature; Cg is getCg's (getCg118119120's for methods 118 to 120).
+    ''' </summary>
+    Private Sub FactorChoiceChanged(sender As Object, e As EventArgs) Handles ComboBox7.SelectedIndexChanged, ComboBoxCi.SelectedIndexChanged, ComboBox6.SelectedIndexChanged, ComboBoxDepth.SelectedIndexChanged, ComboBoxCs.SelectedIndexChanged
+        If flag_load = 0 OrElse this Is Nothing OrElse CType(sender, ComboBox).SelectedIndex < 0 Then Exit Sub
+        Dim code As String = ChosenCableCode()
+        Dim cable As Hashtable = getCable(code)
+        Dim std As String = If(cable IsNot Nothing AndAlso cable.ContainsKey("Standard"), CStr(cable("Standard")), this._StandardForCable)
+        Dim core As Integer = If(cable Is Nothing, this.cable_core, If(CStr(cable("core")) = "S", 0, 1))
+        Dim size As Double = If(ComboBox4.SelectedItem IsNot Nothing, CDbl(ComboBox4.SelectedItem), this.s1)
+        Dim method As Hashtable = ChosenMethod()
+        Dim m As Integer = If(method Is Nothing, this.InstallMethodNum, CInt(method("method")))
+        Dim ground As Boolean = (m >= 21 AndAlso m <= 24) OrElse ASNZS_Functions.IsASNZSGroundMethod(m)
+        If sender Is ComboBox7 Then
+            Dim t As Double = CDbl(ComboBox7.SelectedItem)
+            Dim normal As Double = If(cable IsNot Nothing AndAlso cable.ContainsKey("normal_temperature"), CDbl(cable("normal_temperature")), this.NORMAL_TEMP_S1)
+            Dim ca As Double
+            If ASNZS_Functions.IsASNZSStandard(std) Then
+                ca = ASNZS_Functions.getCaForASNZS(t, normal, ground, std)
+            ElseIf std = "NEC US" Then
+                ca = getCaForNEC(t, normal, method IsNot Nothing AndAlso method.ContainsKey("40deg"), "")
+            ElseIf std = "KSA" Then
+                ca = getCaKSA(t, normal, ground)
+            ElseIf std = "IS" Then
+                ca = getCaForIS(t, CStr(cable("insulation")), ground)
+            ElseIf std = load_data_oblatra.OblatraStandard Then
+                ca = getCaForOblatra(t, normal, ground)
+            ElseIf std = "SANS" AndAlso ground Then
+                ca = getCaGroundForSANS(t)
+            Else
+                ca = getCaForBS(t, normal, ground)
+            End If
+            ' Past the cable's table (hotter than it may run) no factor is set.
+            If ca > 0 Then
+                NumericUpDown4.Value = CDec(ca)
+                chosenFactors("ambient") = t
+            End If
+        ElseIf sender Is ComboBox6 Then
+            Dim n As Integer = CInt(getNumberOfCircuitsFromCg_index(ComboBox6.SelectedIndex))
+            Dim cg As Double = 1
+            If n > 1 AndAlso m >= 118 AndAlso m <= 120 Then
+                cg = getCg118119120(size, m, Phase, core, n, this.DC)
+            ElseIf n > 1 Then
+                cg = getCg(m, this.getReferenceMethod(False), n, core, 0, False, False, std, 0, False, this.getIsMethodEmbedded(), code)
+            End If
+            NumericUpDown5.Value = CDec(cg)
+        ElseIf sender Is ComboBoxCi Then
+            chosenFactors("Ci") = getCiFromCi_index(ComboBoxCi.SelectedIndex)
+        ElseIf sender Is ComboBoxDepth Then
+            chosenFactors("depth") = CDbl(ComboBoxDepth.SelectedItem)
+            chosenFactors("Cc1") = getCc1(m, chosenFactors("depth"), core, size, std)
+        Else
+            Dim r As Double = CDbl(ComboBoxCs.SelectedItem)
+            chosenFactors("soil") = r
+            If std = "SANS" Then
+                chosenFactors("Cc2") = getCc2ForSANS(m, r, core)
+            ElseIf std = "KSA" Then
+                chosenFactors("Cc2") = getCc2ForKSA(m, r, core)
+            ElseIf load_data_oblatra.IsIndianStandard(std) Then
+                chosenFactors("Cc2") = getCc2ForIS(m, r, core)
+            ElseIf std = FleXbusStandard Then
+                chosenFactors("Cc2") = getCc2ForFleXbus(m, r)
+            Else
+                chosenFactors("Cc2") = getCc2ForBS(m, r)
+            End If
+        End If
     End Sub
 
     Protected Sub MarkChanged()

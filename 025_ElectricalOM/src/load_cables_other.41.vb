@@ -798,4 +798,47 @@ Partial Module load_cables_other
 
     End Function
 
+    ''' <summary>
+    ''' The ambient temperature factor of a 70 °C thermoplastic (normal temperature below 80 °C)
+    ''' or 90 °C thermosetting cable: in air IEC 60364-5-52 Table B.52.14 (BS 7671 Table 4B1),
+    ''' reference 30 °C; in the ground Table B.52.15, reference 20 °C. An ambient between columns
+    ''' takes the next hotter one; past the cable's last column it gives -1 (no factor).
+    ''' </summary>
+    Friend Function getCaForBS(AmbientTemp As Double, normalTemperature As Double, isGround As Boolean) As Double
+        Dim temps = {10, 15, 20, 25, 30, 35, 40, 45, 50, 55, 60, 65, 70, 75, 80}
+        Dim values As Double()
+        If isGround Then
+            values = If(normalTemperature < 80, {1.1, 1.05, 1.0, 0.95, 0.89, 0.84, 0.77, 0.71, 0.63, 0.55, 0.45},
+                                                {1.07, 1.04, 1.0, 0.96, 0.93, 0.89, 0.85, 0.8, 0.76, 0.71, 0.65, 0.6, 0.53, 0.46, 0.38})
+        Else
+            values = If(normalTemperature < 80, {1.22, 1.17, 1.12, 1.06, 1.0, 0.94, 0.87, 0.79, 0.71, 0.61, 0.5},
+                                                {1.15, 1.12, 1.08, 1.04, 1.0, 0.96, 0.91, 0.87, 0.82, 0.76, 0.71, 0.65, 0.58, 0.5, 0.41})
+        End If
+        For i As Integer = 0 To values.Length - 1
+            If AmbientTemp <= temps(i) Then Return values(i)
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' The soil thermal resistivity factor for reference method D (IEC 60364-5-52 Table B.52.16,
+    ''' BS 7671 Table 4B3, reference 2.5 K.m/W): method 24 in buried ducts, method 23 direct in
+    ''' the ground. A resistivity between columns takes the next higher one. Other methods give 1.
+    ''' </summary>
+    Friend Function getCc2ForBS(InstallationMethod As Integer, Resistivity As Double) As Double
+        Dim resistivities = {0.5, 0.7, 1, 1.5, 2, 2.5, 3}
+        Dim values As Double()
+        If InstallationMethod = 24 Then
+            values = {1.28, 1.2, 1.18, 1.1, 1.05, 1.0, 0.96}
+        ElseIf InstallationMethod = 23 Then
+            values = {1.88, 1.62, 1.5, 1.28, 1.12, 1.0, 0.9}
+        Else
+            Return 1
+        End If
+        For i As Integer = 0 To values.Length - 1
+            If Resistivity <= resistivities(i) Then Return values(i)
+        Next
+        Return values(values.Length - 1)
+    End Function
+
 End Module

@@ -166,6 +166,31 @@ Public Class CircuitEditorJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' 50 °C and six grouped circuits chosen in the circuit's editor: Apply sets the 90 °C FG7R's
+    ''' ambient factor 0.82 and the grouping factor 0.72 of its method (reference C; IEC 60364-5-52
+    ''' Tables B.52.14 and B.52.17), and the calculation's Iz is what it was over both.
+    ''' </summary>
+    <Fact>
+    Public Sub CorrectionFactorsChosenInTheEditorReachIz()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Network(texts)
+                Dim circuit = net.SinglePhase
+                Dim iz = circuit.Iz
+                texts.AddRange(Edit(net, circuit))
+                Dim editor = net.Project.FinalCircuitEditor1
+                editor.ComboBox7.SelectedItem = 50
+                editor.ComboBox6.SelectedItem = 6
+                texts.AddRange(Answering(Of Form)(Sub() editor.Button1.PerformClick(), Nothing))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                Assert.Equal(0.82, circuit.Ca)
+                Assert.Equal(0.72, circuit.Cg)
+                Assert.Equal(iz / (0.82 * 0.72), circuit.Iz, 1)
+            End Sub)
+    End Sub
+
     ''' <summary>Right after Apply in the board editor, the supply's Edit item opens its dialog.</summary>
     <Fact>
     Public Sub SupplyEditOpensAfterABoardEdit()
