@@ -299,8 +299,6 @@ Public MustInherit Class CircuitEditorBase
         ComboBox2.Items.Clear()
         If table Is Nothing OrElse table("methods") Is Nothing Then Exit Sub
         For Each key As String In table("methods")
-            ' The catalogue also lists methods whose entries are not in the sources (L117_* to L120_*): they can't be offered.
-            If Not methods.ContainsKey(key) Then Continue For
             If methods(key)("phase") <> Phase Then Continue For
             If category > 0 AndAlso methods(key)("category") <> Categories(category - 1) Then Continue For
             Dim info As String = methods(key)("info_code")

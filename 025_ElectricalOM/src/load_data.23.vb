@@ -25,6 +25,7 @@ Partial Public Module load_data
         addMethods23(nfpamethods)
         addMethods24(nfpamethods)
         addMethods100(nfpamethods)
+        addMethods117to120(nfpamethods)
         addMethodsBUSBAR(nfpamethods)
         addMethodsNEC(nfpamethods)
         load_data_flexbus.addMethodsFleXbus(nfpamethods)
