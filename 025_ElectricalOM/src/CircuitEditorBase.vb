@@ -239,7 +239,7 @@ Public MustInherit Class CircuitEditorBase
             NumericUpDown1.Value = loadedParallel
             If this.CableDisplayShceme >= 0 AndAlso this.CableDisplayShceme < ComboboxCableScheme.Items.Count Then ComboboxCableScheme.SelectedIndex = this.CableDisplayShceme
             FillMethods(0)
-            ComboBox2.SelectedIndex = MethodCodes.IndexOf(this.install_method_code)
+            ComboBox2.SelectedIndex = MethodCodes.IndexOf(this.MethodCode)
             InstallationSettingsCombo.SelectedIndex = InstallationSettingsCombo.Items.IndexOf(this.InstallationSetting)
             ComboBox17.SelectedIndex = ComboBox17.Items.IndexOf(CStr(this.ConduitBends))
             ComboBox19.SelectedIndex = ComboBox19.Items.IndexOf(this.ConduitType)
@@ -354,7 +354,19 @@ Public MustInherit Class CircuitEditorBase
             If cableChanged AndAlso ComboBox3.SelectedIndex >= 0 AndAlso ComboBox3.SelectedIndex < cableIndexes.Count Then
                 this.cable_code = CStr(cables(cableIndexes(ComboBox3.SelectedIndex)).Item("code"))
             End If
-            If ComboBox2.SelectedIndex >= 0 AndAlso ComboBox2.SelectedIndex < MethodCodes.Count Then this.install_method_code = MethodCodes(ComboBox2.SelectedIndex)
+            If ComboBox2.SelectedIndex >= 0 AndAlso ComboBox2.SelectedIndex < MethodCodes.Count Then
+                ' The method's key, and its table code as the cable selection and the PD import set it: the
+                ' cable's methods_table entry, else the column the method's table_values_codes names for the
+                ' table code the catalogue gives the cable, else the method's method/submethod/phase.
+                this.MethodCode = MethodCodes(ComboBox2.SelectedIndex)
+                Dim m As Hashtable = methods(this.MethodCode)
+                Dim cable As Hashtable = If(getCable(this.cable_code), New Hashtable)
+                Dim keys As String() = TryCast(cable("methods_table"), String())
+                Dim index As Integer = If(keys Is Nothing, -1, Array.IndexOf(CType(cable("methods"), Array), this.MethodCode))
+                Dim tableCode As Object = If(cable("table_value_cable_code"), If(cable("code_tables"), this.cable_code))
+                Dim codes As Hashtable = TryCast(m("table_values_codes"), Hashtable)
+                this.install_method_code = If(index >= 0 AndAlso index < keys.Length, keys(index), If(codes IsNot Nothing AndAlso codes.ContainsKey(tableCode), CStr(codes(tableCode)), m("method") & "/" & m("submethod") & "/" & m("phase")))
+            End If
             If InstallationSettingsCombo.SelectedItem IsNot Nothing Then this.InstallationSetting = CStr(InstallationSettingsCombo.SelectedItem)
             If ComboBox17.SelectedItem IsNot Nothing AndAlso IsNumeric(ComboBox17.SelectedItem) Then this.ConduitBends = CInt(ComboBox17.SelectedItem)
             If ComboBox19.SelectedItem IsNot Nothing Then this.ConduitType = CStr(ComboBox19.SelectedItem)
@@ -408,7 +420,7 @@ Public MustInherit Class CircuitEditorBase
         If flag_load = 0 OrElse this Is Nothing Then Exit Sub
         cableChanged = True
         ' The methods offered are those of the cable now chosen; the method stays when it has one.
-        Dim method As String = If(ComboBox2.SelectedIndex >= 0 AndAlso ComboBox2.SelectedIndex < MethodCodes.Count, MethodCodes(ComboBox2.SelectedIndex), this.install_method_code)
+        Dim method As String = If(ComboBox2.SelectedIndex >= 0 AndAlso ComboBox2.SelectedIndex < MethodCodes.Count, MethodCodes(ComboBox2.SelectedIndex), this.MethodCode)
         Dim prevLoad As Integer = flag_load
         flag_load = 0
         FillMethods(0)

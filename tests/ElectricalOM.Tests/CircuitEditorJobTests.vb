@@ -90,6 +90,7 @@ Public Class CircuitEditorJobTests
                 texts.AddRange(Edit(net, circuit))
                 Dim editor = net.Project.FinalCircuitEditor1
                 Assert.Same(circuit, editor.this)
+                Assert.Equal("A1_16", editor.MethodCodes.ElementAtOrDefault(editor.ComboBox2.SelectedIndex))
                 editor.TextBox2.Text = "4000"
                 editor.NumericUpDown2.Value = 0.85D
                 editor.Button1.PerformClick()
