@@ -23,7 +23,7 @@ Public Class FrontViewTests
     End Function
 
     ''' <summary>
-    ''' The board front view: a three-way three-phase distribution board fed from the switchboard,
+    ''' The board front view: a three-way three-phase distribution board fed from a three-phase switchboard,
     ''' with a single-phase circuit, a three-phase one, another single-phase one and spare ways,
     ''' opened in PanelForm as a host opens it; a template stored and chosen in the template form
     ''' gets the board one occupant per circuit on its panel, in way order, three slots wide for
@@ -36,12 +36,12 @@ Public Class FrontViewTests
             Sub()
                 Dim host As New TestMain
                 Dim root = host.Open()
-                ' The board on a supply, as the project window's insert items put it.
-                Dim s = root._create_new_supply_from_scratch(3)
+                Dim sb As db = Nothing
+                SchematicJobTests.BuildNetwork(root, sb, type:=3)
                 Dim id = root.DisableRedraw()
                 Dim board As New db With {.Text = "DB1", .isSwitchboard = False, .type = 3, .useCPD = False,
                                           .useIncomerSC = False, .useIncomerEarth = False, .use_isolating_switch = False, ._ways_value = 3}
-                s.Nodes.Add(board)
+                sb.Nodes.Add(board)
                 For Each ph In {1, 3, 1}
                     board.Nodes.Add(New element With {.Text = "C" & board.Nodes.Count + 1, .type = ph, .useCPD = True, .kind = If(ph = 3, MotorKind, ProgramData.LightingKind)})
                 Next

@@ -12,12 +12,14 @@ Public Class SchematicJobTests
     ''' <summary>
     ''' A supply feeding a switchboard with three final circuits, built as the project window does:
     ''' the supply through the schematic, the board and circuits added to the tree with redraw held
-    ''' off meanwhile. No protective device catalogue is shipped here, so they use none.
+    ''' off meanwhile. No protective device catalogue is shipped here, so they use none. Type 3 makes
+    ''' the switchboard three-phase, as the three-phase switchboard item does: only such a one takes
+    ''' a three-phase board or circuit.
     ''' </summary>
-    Friend Shared Function BuildNetwork(root As RootContainer, ByRef board As db, Optional kind As String = "1000") As supply
+    Friend Shared Function BuildNetwork(root As RootContainer, ByRef board As db, Optional kind As String = "1000", Optional type As Integer = 0) As supply
         Dim s = root._create_new_supply_from_scratch(3)
         Dim id = root.DisableRedraw()
-        board = New db With {.isSwitchboard = True, .BusbarSectionDivLocal = True, ._ways_value = 0, .useCPD = False}
+        board = New db With {.isSwitchboard = True, .type = type, .BusbarSectionDivLocal = True, ._ways_value = 0, .useCPD = False}
         s.Nodes.Add(board)
         For i = 1 To 3
             board.Nodes.Add(New element With {.Text = "FC" & i, .useCPD = False, .kind = kind})
