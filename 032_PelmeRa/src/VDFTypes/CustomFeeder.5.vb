@@ -103,6 +103,13 @@ Partial Public Class CustomFeeder
         Return New CustomFeeder(Me)
 
     End Function
+
+    ''' <summary>
+    ''' The layouts and boards take their device-copy source through this name.
+    ''' </summary>
+    Public Function _clone() As Object
+        Return Clone()
+    End Function
 #End Region
 
 #Region "device behaviour"
