@@ -49,9 +49,13 @@ Public Class HangJobTests
         Return net
     End Function
 
-    ''' <summary>The switch to the second feed closed, as its right click "Make closed" does (with undo and recalculation).</summary>
+    ''' <summary>
+    ''' The switch to the second feed closed, as its right click "Make closed" does (with undo and
+    ''' recalculation). The board's supplies are sorted by where their feeds sit: the way of the
+    ''' distribution board, left of the switchboard's own way, takes the first slot.
+    ''' </summary>
     Friend Shared Sub CloseToTheSecondFeed(project As Global.ElectricalOM.main, sb As PelmeRa.Primitives.SwitchBoardOM, texts As List(Of String))
-        Dim port = CInt(CType(sb, Object).Atoms.Length) + 3
+        Dim port = CInt(CType(sb, Object).Atoms.Length)
         texts.AddRange(Answering(Of Form)(Sub() project._schematics_control._ptr_root._close_switch_action(sb, port, True), Nothing))
     End Sub
 
@@ -96,9 +100,9 @@ Public Class HangJobTests
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
                 CloseToTheSecondFeed(net.Project, sb, texts)
                 NoErrors(texts)
-                Assert.Equal(3, sb.ActiveSupplyIndex)
+                Assert.Equal(0, sb.ActiveSupplyIndex)
                 Dim switches = CType(sb.Internal, PelmeRa.VDFTypes.MultiPowerSource)
-                Assert.True(switches._find_switch_opened(0) AndAlso switches._find_switch_closed(3))
+                Assert.True(switches._find_switch_closed(0) AndAlso switches._find_switch_opened(3))
                 Assert.Same(second, sb.ActiveSwitchboard.TreeNode.Parent)
             End Sub)
     End Sub

@@ -193,7 +193,8 @@ Public Class ParallelSupplyTests
 
                 Dim sb = CType(board.ExtendedTag, PelmeRa.Primitives.SwitchBoardOM)
                 Assert.Equal(2, sb.Supplies.Modules.Length)
-                Assert.Same(source.ExtendedTag, sb.Supplies.Modules(1))
+                ' The picked feed, left of the board's own way, is sorted first.
+                Assert.Same(source.ExtendedTag, sb.Supplies.Modules(0))
                 ' The board's way: three spare ways of the distribution board, one a line, now feed it.
                 Assert.Equal(3, source.Nodes.Cast(Of TreeNode)().Count(Function(n) n.Text.EndsWith("==> " & board.Description)))
             End Sub)
