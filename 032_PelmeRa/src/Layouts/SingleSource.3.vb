@@ -84,7 +84,7 @@ Namespace Layouts
         ''' <param name="device">The element to be installed</param>
         ''' <param name="_grip_selection">An object implementing the element <see cref="VDFTypes.FeederSide" />. The 0 element is skipped</param>
         ''' <remarks>The most general install method for IPowerSource elements. Should be preferred over the other methods</remarks>
-        Public Overrides Sub InstallDeviceAt(ByVal device As VDFTypes.ProtectiveDevice, ParamArray _grip_selection() As Object)
+        Public Overrides Sub InstallDeviceAt(ByVal device As VDFTypes.ProtectiveDevice, _grip_selection() As Object)
             ' Only with at least four elements and a FeederSide in element 3 are elements 1 to 3
             ' passed on as unsigned numbers. The side argument is always FeederSide.One. Any other
             ' shape goes to the base overload unchanged.
@@ -101,7 +101,7 @@ Namespace Layouts
         ''' <param name="device">The element to be installed</param>
         ''' <param name="_grip_selection">An object implementing the element <see cref="VDFTypes.FeederSide" />. The 0 element is skipped</param>
         ''' <remarks>The most general install method for IPowerSource elements. Should be preferred over the other methods</remarks>
-        Public Overrides Sub InstallExternalDeviceAt(ByVal device As VDFTypes.ProtectiveDevice, ParamArray _grip_selection() As Object)
+        Public Overrides Sub InstallExternalDeviceAt(ByVal device As VDFTypes.ProtectiveDevice, _grip_selection() As Object)
             ' Unlike InstallDeviceAt, element 3 is passed here as the feeder side itself, followed
             ' by 0.
             If (_grip_selection.Length >= 4) AndAlso (TypeOf _grip_selection(3) Is VDFTypes.FeederSide) Then
@@ -116,7 +116,7 @@ Namespace Layouts
         ''' </summary>
         ''' <param name="_grip_selection">An object implementing the element <see cref="VDFTypes.FeederSide" />. The 0 element is skipped</param>
         ''' <remarks>The most general method for IPowerSource elements. Should be prefered over the other methods</remarks>
-        Public Overrides Sub RemoveDeviceAt(ParamArray _grip_selection() As Object)
+        Public Overrides Sub RemoveDeviceAt(_grip_selection() As Object)
             If (_grip_selection.Length >= 4) AndAlso (TypeOf _grip_selection(3) Is VDFTypes.FeederSide) Then
                 ' Same argument mapping as InstallDeviceAt: the side passed on is always
                 ' FeederSide.One.
@@ -131,7 +131,7 @@ Namespace Layouts
         ''' </summary>
         ''' <param name="_grip_selection">An object implementing the element <see cref="VDFTypes.FeederSide" />. The 0 element is skipped</param>
         ''' <remarks>The most general method for IPowerSource elements. Should be prefered over the other methods</remarks>
-        Public Overrides Sub RemoveExternalDeviceAt(ParamArray _grip_selection() As Object)
+        Public Overrides Sub RemoveExternalDeviceAt(_grip_selection() As Object)
             If (_grip_selection.Length >= 4) AndAlso (TypeOf _grip_selection(3) Is VDFTypes.FeederSide) Then
                 ' Same argument mapping as InstallExternalDeviceAt: element 3 is the side,
                 ' followed by 0.

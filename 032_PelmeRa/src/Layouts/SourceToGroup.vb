@@ -210,26 +210,26 @@ OUT:
             Me.Resize(u)
             Me.Regrow()
         End Sub
-        Public Overridable Sub InstallDeviceAt(device As VDFTypes.ProtectiveDevice, ParamArray _grip_selection() As Object)
+        Public Overridable Overloads Sub InstallDeviceAt(device As VDFTypes.ProtectiveDevice, _grip_selection() As Object)
             ' Element 2 is the device index and element 1 is the circuit index.
             Dim _device_index As UInteger = _grip_selection(2)
             Dim _circuit_index As UInteger = _grip_selection(1)
 
             MyBase.InstallDeviceAt(device, _circuit_index, _device_index)
         End Sub
-        Public Overridable Sub InstallExternalDeviceAt(device As VDFTypes.ProtectiveDevice, ParamArray _grip_selection() As Object)
+        Public Overridable Overloads Sub InstallExternalDeviceAt(device As VDFTypes.ProtectiveDevice, _grip_selection() As Object)
             Dim _device_index As UInteger = _grip_selection(2)
             Dim _circuit_index As UInteger = _grip_selection(1)
 
             MyBase.InstallExternalDeviceAt(device, _circuit_index, _device_index)
         End Sub
-        Public Overridable Sub RemoveDeviceAt(ParamArray _grip_selection() As Object)
+        Public Overridable Overloads Sub RemoveDeviceAt(_grip_selection() As Object)
             Dim _device_index As UInteger = _grip_selection(2)
             Dim _circuit_index As UInteger = _grip_selection(1)
 
             MyBase.RemoveDeviceAt(_circuit_index, _device_index)
         End Sub
-        Public Overridable Sub RemoveExternalDeviceAt(ParamArray _grip_selection() As Object)
+        Public Overridable Overloads Sub RemoveExternalDeviceAt(_grip_selection() As Object)
             Dim _device_index As UInteger = _grip_selection(2)
             Dim _circuit_index As UInteger = _grip_selection(1)
 
