@@ -49,7 +49,7 @@ namespace EOMRevitBrowserWFC
         public static bool ShareParamsReset;
         public static string LinkDirectory;
 
-        private List<PanelTreeNodeHelper> PanelHelpers;
+        private List<PanelTreeNodeHelper> PanelHelpers = new List<PanelTreeNodeHelper>();
 
         public void MagiCADOptions()
         {
@@ -705,8 +705,8 @@ namespace EOMRevitBrowserWFC
 
         /// <summary>
         /// Selecting a panel in the list collapses the simplified tree, then selects and expands
-        /// the panel's simplified copy. SelectedNode is used afterwards without a null check, so
-        /// every list entry is expected to have a copy in tree_pair.
+        /// the panel's simplified copy. An entry without a copy in tree_pair leaves the simplified
+        /// selection as it is.
         /// </summary>
         private void listBox1_SelectedIndexChanged_1(object sender, EventArgs e)
         {
@@ -722,17 +722,22 @@ namespace EOMRevitBrowserWFC
                 
                 // tree_pair is keyed by the simplified node, so finding the simplified node for a
                 // detailed one means a linear scan over all pairs.
+                TreeNode eomNode = null;
                 foreach (TreeNode keyNode in tree_pair.Keys)
                 {
                     if (tree_pair[keyNode] == tn)
                     {
-                        tv_eom.SelectedNode = keyNode;
+                        eomNode = keyNode;
                         break;
                     }
                 }
-                tv_eom.SelectedNode.EnsureVisible();
-                tv_eom.Select();
-                tv_eom.SelectedNode.Expand();
+                if (eomNode != null)
+                {
+                    tv_eom.SelectedNode = eomNode;
+                    tv_eom.SelectedNode.EnsureVisible();
+                    tv_eom.Select();
+                    tv_eom.SelectedNode.Expand();
+                }
             }
         }
 
