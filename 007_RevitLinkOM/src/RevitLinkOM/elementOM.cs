@@ -422,13 +422,13 @@ namespace RevitLinkOM
             try
             {
                 int maxWaysInt = 0;
-                Parameter pnlRating = rvt.get_Parameter(BuiltInParameter.RBS_ELEC_PANEL_MAIN_CB_RATING_PARAM);
+                Parameter pnlRating = rvt.get_Parameter(BuiltInParameter.RBS_ELEC_MAX_POLE_BREAKERS);
                 if (pnlRating != null) {
 
                     var cbRating = pnlRating.AsValueString();
                     if (cbRating != null)
                     {
-                        maxWaysInt = int.Parse(cbRating);
+                        maxWaysInt = pnlRating.AsInteger();
                     }
                 }
                 _MaxWays = maxWaysInt.ToString();
@@ -838,20 +838,20 @@ namespace RevitLinkOM
                 {
                     UtilBrowser.eom_errors = true;
                     UtilBrowser.Log("****** Error setting eom load attributes: (zero will be used to continue...). Revit error message: " + revitinerr.Message);
-                    this.x.Add(new XAttribute("true_load", 0));
-                    this.x.Add(new XAttribute("true_load_a", 0));
-                    this.x.Add(new XAttribute("true_load_b", 0));
-                    this.x.Add(new XAttribute("true_load_c", 0));
-                    this.x.Add(new XAttribute("apparent_load", 0));
-                    this.x.Add(new XAttribute("apparent_load_a", 0));
-                    this.x.Add(new XAttribute("apparent_load_b", 0));
-                    this.x.Add(new XAttribute("apparent_load_c", 0));
-                    this.x.Add(new XAttribute("apparent_current", 0));
-                    this.x.Add(new XAttribute("apparent_current_a", 0));
-                    this.x.Add(new XAttribute("apparent_current_b", 0));
-                    this.x.Add(new XAttribute("apparent_current_c", 0));
-                    this.x.Add(new XAttribute("pf", 1));
-                    this.x.Add(new XAttribute("rating", 0));
+                    setXElementValue("true_load", "0");
+                    setXElementValue("true_load_a", "0");
+                    setXElementValue("true_load_b", "0");
+                    setXElementValue("true_load_c", "0");
+                    setXElementValue("apparent_load", "0");
+                    setXElementValue("apparent_load_a", "0");
+                    setXElementValue("apparent_load_b", "0");
+                    setXElementValue("apparent_load_c", "0");
+                    setXElementValue("apparent_current", "0");
+                    setXElementValue("apparent_current_a", "0");
+                    setXElementValue("apparent_current_b", "0");
+                    setXElementValue("apparent_current_c", "0");
+                    setXElementValue("pf", "1");
+                    setXElementValue("rating", "0");
 
 
                 }
