@@ -213,15 +213,15 @@ namespace RevitLinkOM.ContainmentFill
         /// </summary>
         private static readonly Regex Main = new Regex(
             @"^\s*(?<mult>(?:\d+\s*x\s*)*)(?<cores>\d+(?:\.\d+)?)\s*C(?<te>\s*\+\s*E)?\s*x?\s*" +
-            @"(?<csa>\d+(?:\.\d+)?)\s*(?<rest>.*)$", RegexOptions.IgnoreCase);
+            @"(?<csa>\d+(?:[.,]\d+)?)\s*(?<rest>.*)$", RegexOptions.IgnoreCase);
 
         private static readonly Regex SeparateNeutral = new Regex(
-            @"^\s*/\s*(?:(?<n>\d+)\s*x\s*)?1\s*C\s*x\s*(?<csa>\d+(?:\.\d+)?)\s*N", RegexOptions.IgnoreCase);
+            @"^\s*/\s*(?:(?<n>\d+)\s*x\s*)?1\s*C\s*x\s*(?<csa>\d+(?:[.,]\d+)?)\s*N", RegexOptions.IgnoreCase);
 
         private static readonly Regex ReducedNeutral = new Regex(
-            @"^\s*/\s*(?<csa>\d+(?:\.\d+)?)\s*N", RegexOptions.IgnoreCase);
+            @"^\s*/\s*(?<csa>\d+(?:[.,]\d+)?)\s*N", RegexOptions.IgnoreCase);
 
         private static readonly Regex SeparateCpc = new Regex(
-            @"^\s*(?<mult>(?:\d+\s*x\s*)*)(?<csa>\d+(?:\.\d+)?)\s*mm²?\s*E\s*$", RegexOptions.IgnoreCase);
+            @"^\s*(?<mult>(?:\d+\s*x\s*)*)(?<csa>\d+(?:[.,]\d+)?)\s*mm²?\s*E\s*$", RegexOptions.IgnoreCase);
     }
 }
