@@ -441,18 +441,24 @@ namespace RevitLinkOM.ContainmentFill
 
         private static List<Preset> SavedPresets()
         {
-            var list = new List<Preset>();
             try
             {
-                if (!File.Exists(PresetFile)) return list;
-                foreach (var line in File.ReadAllLines(PresetFile, Encoding.UTF8))
-                {
-                    int tab = line.IndexOf('\t');
-                    if (tab <= 0) continue;
-                    list.Add(new Preset { Name = line.Substring(0, tab), Compartments = Read(line.Substring(tab + 1)), Saved = true });
-                }
+                return ReadPresetFile();
             }
             catch (Exception) { }
+            return new List<Preset>();
+        }
+
+        private static List<Preset> ReadPresetFile()
+        {
+            var list = new List<Preset>();
+            if (!File.Exists(PresetFile)) return list;
+            foreach (var line in File.ReadAllLines(PresetFile, Encoding.UTF8))
+            {
+                int tab = line.IndexOf('\t');
+                if (tab <= 0) continue;
+                list.Add(new Preset { Name = line.Substring(0, tab), Compartments = Read(line.Substring(tab + 1)), Saved = true });
+            }
             return list;
         }
 
@@ -460,7 +466,7 @@ namespace RevitLinkOM.ContainmentFill
         {
             // Saving replaces a preset of the same name, matched without regard to case. Passing
             // null compartments deletes it.
-            var list = SavedPresets().Where(p => !p.Name.Equals(name, StringComparison.OrdinalIgnoreCase)).ToList();
+            var list = ReadPresetFile().Where(p => !p.Name.Equals(name, StringComparison.OrdinalIgnoreCase)).ToList();
             if (compartments != null)
                 list.Add(new Preset { Name = name, Compartments = Copy(compartments), Saved = true });
             Directory.CreateDirectory(Path.GetDirectoryName(PresetFile));
