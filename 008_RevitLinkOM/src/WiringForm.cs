@@ -62,7 +62,13 @@ namespace RevitLinkOM
             FormClosed += (s, e) =>
             {
                 if (previewShown)
-                    Run(ClearPreview);
+                {
+                    // The queued clear does not depend on the form, which is disposed by then.
+                    if (Queue == null)
+                        ClearPreview();
+                    else
+                        Queue.Run(app => ClearPreview());
+                }
             };
         }
 
@@ -272,7 +278,16 @@ namespace RevitLinkOM
 
             if (Targets == null)
             {
-                Util.setWiringPath(SystemElement, WireElevationAbsolute, checkBoxRing.Checked, containment, selections, null);
+                try
+                {
+                    Util.setWiringPath(SystemElement, WireElevationAbsolute, checkBoxRing.Checked, containment, selections, null);
+                }
+                catch
+                {
+                    transaction.RollBack();
+                    transaction.Dispose();
+                    throw;
+                }
             }
             else
             {
@@ -321,8 +336,11 @@ namespace RevitLinkOM
 
             if (containment != null && containment.Count > 0)
             {
-                // Pre-fills the box with the first containment point's height, rounded to mm.
-                textBox1.Text = Math.Round(containment[0].Z * 1000 * Util.InchToM).ToString();
+                // Pre-fills the box with the first containment point's height above the element's
+                // floor, rounded to mm.
+                Level floorLevel = doc.Document.GetElement(Element.LevelId) as Level;
+                double floorZ = floorLevel == null ? 0 : floorLevel.Elevation;
+                textBox1.Text = Math.Round((containment[0].Z - floorZ) * 1000 * Util.InchToM).ToString();
             }
 
             FilteredElementCollector collector = new FilteredElementCollector(doc.Document);
@@ -342,7 +360,7 @@ namespace RevitLinkOM
             if (elementLevel != null)
             {
                 // Setting the index also fills label3 through the designer-wired handler.
-                listBox1.SelectedIndex = levels.IndexOf(elementLevel);
+                listBox1.SelectedIndex = levels.FindIndex(l => l.Id.Equals(elementLevel.Id));
             }
 
             if (Targets != null)
