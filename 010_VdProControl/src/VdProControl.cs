@@ -63,7 +63,7 @@ namespace VdProControl
     [ToolboxBitmap(typeof(MiviTro.Professional.Resources.toolboximage), "toolboximage")]
     [Guid("0A38BA85-110C-4257-B8C4-9986158ED7DF")]
     [ProgId("VdProControl")]
-    [PermissionSetAttribute(SecurityAction.Assert, Name="FullTrust")]
+    [PermissionSetAttribute(SecurityAction.Demand, Name="FullTrust")]
     [SecurityPermissionAttribute(SecurityAction.Assert, UnmanagedCode=true)]
     [UIPermissionAttribute(SecurityAction.Assert, Window = UIPermissionWindow.AllWindows)]
     public sealed class VdProControl : UserControl, _DVdraw, MiviTro.Professional.vdObjects.IWrapperObjectPtr
