@@ -632,6 +632,8 @@ namespace OpenVDF
       private void Clear()
       {
         header = new ENHMETAHEADER();
+        this.entities = new vdEntities();
+        entities.SetUnRegisterDocument(doc);
         IDCount = 1;
         isinpath = false;
         is_save = false;
@@ -1113,13 +1115,13 @@ namespace OpenVDF
                 int x = emr[0];
                 int y = emr[1];
                 int r = emr[2];
-                double sa = emr[3];
-                double sw = emr[4];
+                double sa = BitConverter.ToSingle(BitConverter.GetBytes(emr[3]), 0) * Math.PI / 180.0;
+                double sw = BitConverter.ToSingle(BitConverter.GetBytes(emr[4]), 0) * Math.PI / 180.0;
                 vdArc arc = new vdArc(doc);
                 arc.Center = new gPoint(x, y, 0);
                 arc.Radius = r;
-                arc.StartAngle = sa;
-                arc.EndAngle = sw;
+                arc.StartAngle = sw < 0 ? -sa : -(sa + sw);
+                arc.EndAngle = sw < 0 ? -(sa + sw) : -sa;
                 updateCurrentPen(hdc, arc);
                 AddFigure(arc, recordType, IDCount);
               }
@@ -1326,9 +1328,8 @@ namespace OpenVDF
                 // several records without sharing state.
                 vdPolyhatch ph = plHatch.Clone(doc) as vdPolyhatch;
 
-                // Only FillPath takes the brush fill. Stroke and stroke-and-fill both get the pen
-                // only.
-                if (recordType == EmfPlusRecordType.EmfFillPath)
+                // FillPath and stroke-and-fill take the brush fill. Stroke gets the pen only.
+                if (recordType == EmfPlusRecordType.EmfFillPath || recordType == EmfPlusRecordType.EmfStrokeAndFillPath)
                 {
                   updateCurrentFill(hdc, ph, false);
                 }
@@ -1357,7 +1358,7 @@ namespace OpenVDF
                 switch (record.iMode)
                 {
                   case CombineRgn.RGN_COPY:
-                    { if (this.plHatch_clip != null)
+                    {
                         this.plHatch_clip = this.plHatch.Clone(doc) as vdPolyhatch;
                     } break;
                   default :
@@ -1542,14 +1543,14 @@ namespace OpenVDF
                 MemoryStream ms = new MemoryStream();
                 BinaryWriter bw = new BinaryWriter(ms);
                 bw.Write((short)19778);
-                bw.Write(14 + dataSize - 72);
+                bw.Write(14 + dataSize - (offBmiSrc - 8));
                 bw.Write((short)0);
                 bw.Write((short)0);
-                bw.Write(14 + dataSize - cbBmiSTC - 72);
+                bw.Write(14 + dataSize - cbBmiSTC - (offBmiSrc - 8));
                 // Bytes are taken from the managed copy made before playback, not read again
                 // through the record pointer, so the image definition never depends on unmanaged
                 // memory after this callback returns.
-                bw.Write(buffer, 72, dataSize - 72);
+                bw.Write(buffer, offBmiSrc - 8, dataSize - (offBmiSrc - 8));
                 bw.Flush();
                 bw.Seek(0, SeekOrigin.Begin);
                 vdImageDef imgdef = new vdImageDef(doc, doc.Images.getUniqueTableName("emf_"));
@@ -1786,21 +1787,22 @@ namespace OpenVDF
                   break;
                 }
                 EMRSMALLTEXTOUTA stext = (EMRSMALLTEXTOUTA)Marshal.PtrToStructure(data, typeof(EMRSMALLTEXTOUTA));
+                long textOffset = Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64() + ((stext.fOptions & TextOptions.SMALLTEXT_TYPE_WITHOUT_CLIP) == TextOptions.SMALLTEXT_TYPE_WITHOUT_CLIP ? 0 : Marshal.SizeOf(typeof(RECTL)));
                 // The small-text flags choose between 1-byte and 2-byte characters. The same
                 // choice must drive both the bounds check and the string read below, or a Unicode
                 // string would be checked for half its length.
-                if (!RecordHolds(dataSize, Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64(), stext.nChars, (stext.fOptions & TextOptions.SMALLTEXT_TYPE_ANSI) == TextOptions.SMALLTEXT_TYPE_ANSI ? 1 : 2))
+                if (!RecordHolds(dataSize, textOffset, stext.nChars, (stext.fOptions & TextOptions.SMALLTEXT_TYPE_ANSI) == TextOptions.SMALLTEXT_TYPE_ANSI ? 1 : 2))
                 {
                   break;
                 }
                 vdText text = new vdText(doc);
                 if ((stext.fOptions & TextOptions.SMALLTEXT_TYPE_ANSI) == TextOptions.SMALLTEXT_TYPE_ANSI)
                 {
-                  text.TextString = Marshal.PtrToStringAnsi(new IntPtr(data.ToInt64() + Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64()), stext.nChars);
+                  text.TextString = Marshal.PtrToStringAnsi(new IntPtr(data.ToInt64() + textOffset), stext.nChars);
                 }
                 else
                 {
-                  text.TextString = Marshal.PtrToStringUni(new IntPtr(data.ToInt64() + Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64()), stext.nChars);
+                  text.TextString = Marshal.PtrToStringUni(new IntPtr(data.ToInt64() + textOffset), stext.nChars);
                 }
 
                 getcurrentFontStyle(hdc, text);
