@@ -973,6 +973,7 @@ namespace OpenVDF
             if (ret == null)
             {
                 linetypes.InitDefaults(linetypes.Document);
+                ret = linetypes.FindName(name);
             }
             if (ret == null) ret = retdefault;
             return ret;
