@@ -32,12 +32,12 @@ namespace talveRia
                         vdTextstyle ts = Doc.FindFromHandle(new vdHandle(res.m_handle), typeof(vdTextstyle)) as vdTextstyle;
                         if (ts != null)
                         {
-                            // The line type is looked up by name, and its result is used without a
-                            // null check.
+                            // The line type is looked up by name, and an unknown name is
+                            // skipped.
                             vdLineType lineType = Doc.LineTypes.FindName(res.m_stylename);
                             // Segment indexes beyond the parsed segment count are skipped rather
                             // than thrown on.
-                            if (lineType.Segments.Count > res.m_segment)
+                            if (lineType != null && lineType.Segments.Count > res.m_segment)
                             {
                                 lineType.Segments[res.m_segment].ShapeStyle = ts.GrTextStyle;
                             }
