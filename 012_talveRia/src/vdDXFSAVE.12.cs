@@ -142,7 +142,7 @@ namespace talveRia
                 AddRecord(220, normal.y);
                 AddRecord(230, normal.z);
             }
-            AddRecord(3, m_attrib.TextString);
+            AddRecord(3, m_attrib.PromptString);
             AddRecord(2, m_attrib.TagString);
             int flags = 0;
             if (m_attrib.InVisibleMode) flags += 1;
