@@ -481,7 +481,7 @@ namespace talveRia
                     userOverwrite = true;
                 }
                 AddRecord(1070, "280");
-                AddRecord(1070, ((int)(mydim.TextHorRotation)).ToString());
+                AddRecord(1070, ((int)(mydim.TextHorJust)).ToString());
 
             }
 
@@ -535,7 +535,7 @@ namespace talveRia
                 AddRecord(1070, fixColor(mydim.TextColor));
             }
             // ExtLineColor
-            if (mydim.HasOverwritevalue(vdDimension.DimOverWrite.ArrowLockedToLine))
+            if (mydim.HasOverwritevalue(vdDimension.DimOverWrite.ExtLineColor))
             {
                 if (!userOverwrite)
                 {
@@ -589,7 +589,7 @@ namespace talveRia
 
 
             // ValuePrecision
-            if (mydim.HasOverwritevalue(vdDimension.DimOverWrite.ADec))
+            if (mydim.HasOverwritevalue(vdDimension.DimOverWrite.ValuePrecision))
             {
                 if (!userOverwrite)
                 {
