@@ -475,10 +475,10 @@ namespace talveRia
 
             foreach (string appname in handledItems)
             {
-                // ACAD is skipped here because it is either written above as a fixed name or
-                // already counted. This keeps it from being written twice. The comparison is
-                // case-sensitive.
-                if (!appname.Equals("ACAD"))
+                // ACAD is written here only when it is among the document's names, in which case
+                // the fixed entry above was skipped. This keeps it from being written twice. The
+                // comparison is case-sensitive.
+                if (!appname.Equals("ACAD") || handledItems.Contains("ACAD", true))
                 {
                     if (appname != "" && appname != string.Empty)
                     {
