@@ -546,10 +546,10 @@ namespace talveRia
                         paperspacename = "*Paper_Space";
                     else
                     {
-                        // Otherwise the active layout is named *Paper_Space, and so is every
-                        // layout when the active layout is a split layout. All other layouts are
+                        // Otherwise the active layout is named *Paper_Space, or the layout named
+                        // Layout1 when the active layout is a split layout. All other layouts are
                         // numbered.
-                        if (lay.Name == this.MainDoc.ActiveLayOut.Name  || this.MainDoc.ActiveLayOut is vdLayoutSplit)
+                        if (lay.Name == this.MainDoc.ActiveLayOut.Name  || (this.MainDoc.ActiveLayOut is vdLayoutSplit && lay.Name == "Layout1"))
                             paperspacename = "*Paper_Space";
                         else
                         {
@@ -889,10 +889,18 @@ namespace talveRia
             if (AddInitial)
             {
                 vdLayout ActiveLayout = MainDoc.ActiveLayOut;
-                // When the model layout is active, the first layout supplies the *Paper_Space
-                // contents. A split layout is replaced by the layout named Layout1.
+                // When the model layout is active, the first live layout that is not split
+                // supplies the *Paper_Space contents. A split layout is replaced by the layout
+                // named Layout1.
                 if (ActiveLayout.Name.ToLower(CultureInfo.InvariantCulture) == "model")
-                    ActiveLayout = MainDoc.LayOuts[0];
+                {
+                    foreach (vdLayout lay in MainDoc.LayOuts)
+                    {
+                        if (lay.Deleted || lay is vdLayoutSplit) continue;
+                        ActiveLayout = lay;
+                        break;
+                    }
+                }
                 
                 if(ActiveLayout is vdLayoutSplit)
                     ActiveLayout = MainDoc.LayOuts.FindName("Layout1");
