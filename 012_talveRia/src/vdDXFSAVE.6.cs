@@ -554,6 +554,8 @@ namespace talveRia
             nFlag = plTagged.VertexList.Count;
             if (plTagged.Flag == VdConstPlineFlag.PlFlagCLOSE && !plTagged.VertexList.IsClosed())
                 nFlag++;
+            if (degCurve == 2)
+                nFlag = 0;
             this.AddRecord(74, nFlag.ToString());
 
             this.AddRecord(42, 1e-10);
@@ -731,11 +733,12 @@ namespace talveRia
                 this.AddRecord(100, "AcDb2dVertex");
 
                 pt = new Vertex(points[i]);
+                pt = matEcs2Wcs.Transform(pt);
                 this.AddRecord(10, pt.x);
                 this.AddRecord(20, pt.y);
                 this.AddRecord(30, pt.z);
-                // Flag 8 marks these as spline-fit vertices. The sample points are written without
-                // the matrix transform.
+                // Flag 8 marks these as spline-fit vertices. The sample points go through the same
+                // matrix transform as the control vertices.
                 this.AddRecord(70, "8");
             }
 
