@@ -531,7 +531,7 @@ namespace talveRia
             // Line breaks are removed so the value fits on a single DXF line.
             vStr = Ent.TextString.Replace("\r\n", "");
             vStr = vStr.Replace("\n", "");
-            vTag = Ent.TextString.Replace("\r\n", "");
+            vTag = vTag.Replace("\r\n", "");
             vTag = vTag.Replace("\n", "");
 			AddRecord(3, StringToDXF(vStr));
 			AddRecord(2, StringToDXF(vTag));
