@@ -261,10 +261,10 @@ namespace talveRia
                                 }
                                 arcStartAngle = arcStartAngle * 180.0 / 3.1415926535897931;
                                 arcEndAngle = arcEndAngle * 180.0 / 3.1415926535897931;
-                                // The next edge's expected start comes from the converted end
-                                // angle, mirrored back. For an unflipped 90° end this is the point
-                                // at 270° on the circle.
-                                lastPoint = MiviTro.Geometry.gPoint.Polar(vdArc.Center, (360.0 - arcEndAngle) * 3.1415926535897931 / 180.0, vdArc.Radius);
+                                // The next edge's expected start is the arc's end point: the converted
+                                // end angle for an unflipped arc, or that angle mirrored back for a
+                                // flipped one.
+                                lastPoint = MiviTro.Geometry.gPoint.Polar(vdArc.Center, (arcCounterClockwise == 1 ? arcEndAngle : 360.0 - arcEndAngle) * 3.1415926535897931 / 180.0, vdArc.Radius);
                                 // The end angle is kept above the start so the sweep is positive.
                                 // Example: start 300°, end 60° is written as 300° to 420°.
                                 if (arcEndAngle < arcStartAngle)
@@ -433,9 +433,36 @@ namespace talveRia
                                 MiviTro.Geometry.gPoints samplePoints = vdRect.GetSamplePoints(4, 0.0);
                                 MiviTro.Geometry.Vertexes rectVertexes = new MiviTro.Geometry.Vertexes();
                                 rectVertexes.AddRange(samplePoints);
+                                rectVertexes = this.fixpoints(rectVertexes, extrusionVector);
+                                if (!isPolylineBoundary)
+                                {
+                                    // Inside an edge loop the closed rect is one degree-1 spline edge.
+                                    int rectControlCount = rectVertexes.Count + 1;
+                                    this.AddRecord(72, "4");
+                                    this.AddRecord(94, "1");
+                                    this.AddRecord(73, "0");
+                                    this.AddRecord(74, "0");
+                                    this.AddRecord(95, (rectControlCount + 2).ToString());
+                                    this.AddRecord(96, rectControlCount.ToString());
+                                    for (int k = 0; k < rectControlCount + 2; k++)
+                                    {
+                                        this.AddRecord(40, (double)System.Math.Min(System.Math.Max(k - 1, 0), rectControlCount - 1));
+                                    }
+                                    for (int k = 0; k < rectControlCount; k++)
+                                    {
+                                        MiviTro.Geometry.gPoint rectControl = vdRect.ECSMatrix.Transform(rectVertexes[k % rectVertexes.Count]);
+                                        this.AddRecord(10, rectControl.x);
+                                        this.AddRecord(20, rectControl.y);
+                                    }
+                                    if (this.version > 2004)
+                                    {
+                                        this.AddRecord(97, "0");
+                                    }
+                                    lastPoint = null;
+                                    break;
+                                }
                                 this.AddRecord(72, "0");
                                 this.AddRecord(73, "1");
-                                rectVertexes = this.fixpoints(rectVertexes, extrusionVector);
                                 MiviTro.Geometry.Matrix matrix = new MiviTro.Geometry.Matrix();
                                 matrix.ApplyECS2WCS(extrusionVector);
                                 this.AddRecord(93, rectVertexes.Count.ToString());
@@ -851,9 +878,17 @@ namespace talveRia
                 this.AddRecord(20, vertex.y);
                 this.AddRecord(30, vertex.z);
             }
-            // The face-list size is declared as four entries per face, but triangles write four
-            // entries too: the count plus three indices.
-            this.AddRecord(93, (double)(faceList.Count / 5 * 4));
+            // The face-list size counts four entries for each triangle (the count plus three
+            // indices) and five for each quad.
+            int faceListSize = 0;
+            for (int i = 0; i < faceList.Count / 5; i++)
+            {
+                int firstIndex = System.Math.Abs(faceList[i * 5]);
+                int thirdIndex = System.Math.Abs(faceList[i * 5 + 2]);
+                int fourthIndex = System.Math.Abs(faceList[i * 5 + 3]);
+                faceListSize += (firstIndex == fourthIndex || thirdIndex == fourthIndex) ? 4 : 5;
+            }
+            this.AddRecord(93, (double)faceListSize);
             for (int i = 0; i < faceList.Count / 5; i++)
             {
                 int vertex1 = System.Math.Abs(faceList[i * 5]);
