@@ -270,7 +270,7 @@ namespace talveRia
                                     string handle = xRefLayers[layer];
                                     if (handle != null && handle != "")
                                     {
-                                        AddRecord(331, lay.Handle.ToStringValue());
+                                        AddRecord(331, handle);
                                     }
                                     
                                 }
