@@ -838,7 +838,7 @@ namespace talveRia
                     this.AddRecord(0x3e8, fig.Label);
                 }
                 IvdHatchFigure figure = fig as IvdHatchFigure;
-                if (figure != null)
+                if ((figure != null) && (figure.HatchProperties != null))
                 {
                     if (figure.HatchProperties.Solid2dTransparency != 0xff)
                     {
