@@ -302,7 +302,7 @@ namespace talveRia
 						// Width of the text box after scaling, used to stretch the last leader
 						// vertex past the text so the line runs under it.
 						double wid = tempArrList[0].Distance2D(tempArrList[1]);
-						if (dimType > 64)
+						if ((dimType & 64) == 64)
 						{
 							vtext.Rotation = 1.5707963267949;
 							if (p3.y < p4.y)
