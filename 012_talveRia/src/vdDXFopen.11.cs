@@ -357,6 +357,7 @@ namespace talveRia {
             this.ReadCurrentRecord();
             while ((foundboundaries < numboundaries)) {
                 vdCurves curves = new vdCurves();
+                bool recordAhead = false;
                 if ((record.CodeStr != 92)) {
                     return false;
                 }
@@ -433,6 +434,9 @@ namespace talveRia {
                             return false;
                         }
                         edgetype = int.Parse(record.ValueStr, System.Globalization.NumberStyles.Any);
+                        // A spline edge ends with the record after it already current, unless a
+                        // fit-data count (files of version 24 and later) stands there.
+                        recordAhead = ((edgetype == 4) && (version < 24));
                         DoubleArray knots = new DoubleArray();
                         DoubleArray weights = new DoubleArray();
                         switch (edgetype) {
@@ -666,7 +670,9 @@ namespace talveRia {
                 }
                 // The record after the edges may be the 97 source-object count, followed by any
                 // number of 330 handles.
-                this.ReadCurrentRecord();
+                if ((recordAhead == false)) {
+                    this.ReadCurrentRecord();
+                }
                 if ((record.CodeStr == 97)) {
                     hatchentities = int.Parse(record.ValueStr, System.Globalization.NumberStyles.Any);
                     this.ReadCurrentRecord();
