@@ -639,15 +639,14 @@ namespace talveRia
             }
 
             // As in AddVport, the eye point is the target plus the direction only for perspective
-            // views. The twist angle (code 50) is passed to RotateZMatrix without a degree
-            // conversion.
+            // views. The twist angle (code 50) is converted from degrees before RotateZMatrix.
             gPoint pt3 = pt1 + pt2;
             if (!isPerspective)
                 pt3 = pt1;
             Matrix mat = new Matrix();
             mat.TranslateMatrix(-pt3.x, -pt3.y, -pt3.z);
             mat.ApplyWCS2ECS(pt2);
-            mat.RotateZMatrix(num4);
+            mat.RotateZMatrix(Globals.DegreesToRadians(num4));
             vd.ViewWorldToViewMatrix = mat;
             // Views named "Anonymous" are parsed but not added to the document.
             if (vd.Name != "Anonymous")
