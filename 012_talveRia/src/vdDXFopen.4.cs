@@ -114,10 +114,10 @@ namespace talveRia
                         hatch.HatchProperties.Solid2dTransparency = tran;
                     }
                 }
+                return true;
             }
-            // This is a separate if rather than an else-if, so the VDEXTRASOLID2D branch falls
-            // through these checks with rec already advanced one record and ends at the final
-            // return.
+            // This is a separate if rather than an else-if; the VDEXTRASOLID2D branch returns
+            // with rec already advanced one record before reaching these checks.
             if (value == "ACAD")
             {
                 this.ReadCurrentRecord();
@@ -493,9 +493,10 @@ namespace talveRia
                     } while (rec.CodeStr != 0 && rec.CodeStr != 1001);
                     return true;
                 }
+                return true;
             }
-            // A separate if, so after the VDEXTRALINETYPE branch sets a linetype, the code reaches
-            // the final return with rec advanced.
+            // A separate if; after the VDEXTRALINETYPE branch sets a linetype, it returns with rec
+            // advanced.
             if (value == "HATCHBACKGROUNDCOLOR")
             {
                 this.ReadCurrentRecord();
