@@ -124,10 +124,11 @@ namespace talveRia
                                 if (j > 0)
                                 {
                                     // The counter advances by the vertex count of each face
-                                    // record, not by one face. So k counts index values, and a
-                                    // face with j other than 3 or 4 still uses up j of k without
-                                    // its indexes being read.
-                                    i += j;
+                                    // record plus one for the count record itself, not by one
+                                    // face. So k counts count records and index values, and a
+                                    // face with j other than 3 or 4 still uses up j + 1 of k
+                                    // without its indexes being read.
+                                    i += j + 1;
 
                                     if (j == 3)
                                     {
