@@ -145,10 +145,10 @@ namespace talveRia
                 else
                 {
                     double angle =  Globals.RadiansToDegrees(polyhatch.HatchProperties.HatchAngle);
-                    // The angle of the first pattern line is what decides the fill mode, so the
-                    // value read from HatchAngle above is overwritten. PatternLines is empty on
-                    // this branch, so indexing [0] assumes AddPatternData left at least one line.
-                    angle =  Globals.RadiansToDegrees(polyhatch.HatchProperties.HatchPattern.PatternLines[0].Angle);
+                    // The angle of the first pattern line, when there is one, decides the fill
+                    // mode; otherwise the value read from HatchAngle above is used.
+                    if (polyhatch.HatchProperties.HatchPattern.PatternLines.Count > 0)
+                        angle =  Globals.RadiansToDegrees(polyhatch.HatchProperties.HatchPattern.PatternLines[0].Angle);
                     if (Globals.AreEqualAngle(angle, 0, 0.01))
                         polyhatch.HatchProperties.FillMode = VdConstFill.VdFillModeLine;
                     else if (Globals.AreEqualAngle(angle, 45, 0.01))
