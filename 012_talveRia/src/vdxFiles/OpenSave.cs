@@ -65,11 +65,12 @@ namespace vdxFiles
                         ret = OpenVDF.StreamReader.ReadDocument(reader, doc,false);
                     }
                     catch (Exception e) { parentdoc.RaiseGenericError("vdDocument.Open", e.Message); doc.New(); ret = false; }
-                    // The stream is closed only on the valid path; an invalid file falls through
-                    // with this stream still open.
+                    // The stream is closed here on the valid path; an invalid file closes it
+                    // before falling through.
                     fs.Close();
                     return ret;
                 }
+                fs.Close();
             }
 
             // Off Windows the built-in DXF reader is always used; on Windows only when
