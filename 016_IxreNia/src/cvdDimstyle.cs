@@ -67,7 +67,7 @@ namespace IxreNia
         public string ArrowName
         {
             // Returns a fresh copy of the block name.
-            get { return new string(Wrapper.ArrowBlock.Name.ToCharArray()); }
+            get { return Wrapper.ArrowBlock == null ? string.Empty : new string(Wrapper.ArrowBlock.Name.ToCharArray()); }
             set
             {
                 // The lookup result is assigned without a check, so an unknown name stores null.
@@ -88,7 +88,7 @@ namespace IxreNia
         public string TextStyle
         {
             // Returns a fresh copy of the text style name.
-            get { return new string(Wrapper.TextStyle.Name.ToCharArray()); }
+            get { return Wrapper.TextStyle == null ? string.Empty : new string(Wrapper.TextStyle.Name.ToCharArray()); }
             set
             {
                 // The lookup result is assigned without a check, so an unknown style name stores
