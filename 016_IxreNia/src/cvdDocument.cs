@@ -1436,12 +1436,12 @@ namespace IxreNia
             {
                 // Any "dwg..." or "dxf..." value is stored as the matching DXF version string. A
                 // year suffix of 2005 maps to DXF2004. Any other value becomes DefaultVersion.
-                // Note that a setter value ending in "0" followed by "10" also matches, since only
-                // the ending is tested.
+                // Note that values ending in "2010" or "2013" are excluded from the shorter "10"
+                // and "13" checks.
                 string lower = value.ToLower(System.Globalization.CultureInfo.InvariantCulture);
                 if (lower.StartsWith("dwg")|| lower.StartsWith("dxf"))
                 {
-                    if (lower.EndsWith("10"))
+                    if (lower.EndsWith("10") && !lower.EndsWith("2010"))
                     {
                         Wrapper.Version = "DXF10";
                     }
@@ -1449,7 +1449,7 @@ namespace IxreNia
                     {
                         Wrapper.Version = "DXF11";
                     }
-                    else if (lower.EndsWith("13"))
+                    else if (lower.EndsWith("13") && !lower.EndsWith("2013"))
                     {
                         Wrapper.Version = "DXF13";
                     }
