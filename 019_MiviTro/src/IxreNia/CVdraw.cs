@@ -451,7 +451,7 @@ namespace IxreNia
             int i = 0;
             // This compares raw entity positions, deleted figures included, so the result is a raw
             // index for RemoveAt and InsertAt and not an index for this[int].
-            foreach (IxveVo.vdFigure fig in Wrapper.Entities)
+            foreach (object fig in Wrapper.Entities)
             {
                 if (fig == findObj.WrapperObject)
                     return i;
