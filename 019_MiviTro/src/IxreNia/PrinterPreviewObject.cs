@@ -260,6 +260,7 @@ namespace IxreNia
                             Bitmap b = p.printer.DrawToBitmap(graphics.DpiY, rect1, false);
                             graphics.PageUnit = GraphicsUnit.Pixel;
                             if (b != null) graphics.DrawImage(b, new System.Drawing.Point());
+                            if (b != null) b.Dispose();
                             graphics.Flush();
                             User32Lib.IntEndPaint(p.windowhandle, ref pnt);
                             graphics.Dispose();
