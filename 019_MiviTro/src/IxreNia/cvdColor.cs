@@ -50,14 +50,12 @@ namespace IxreNia
                 // A null or empty string leaves the color as it is and raises no change event.
                 if (value == null) return;
                 if (value == "") return;
-				// BYLAYER returns early, so it is the only keyword that does not raise
-				// OnColorValueChanged.
+				// Every keyword, BYLAYER included, raises OnColorValueChanged.
 				if (string.Compare(value,"BYLAYER",true)==0)
 				{
 					this.Wrapper.ByLayer=true;
-					return;
 				}
-				if (string.Compare(value,"BYBLOCK",true)==0)
+				else if (string.Compare(value,"BYBLOCK",true)==0)
 				{
 					this.Wrapper.ByBlock=true;
 				}
