@@ -474,7 +474,7 @@ namespace IxreNia
                     l = System.Runtime.InteropServices.Marshal.GetIUnknownForObject(mCommandAction);
                 else
                     l = System.Runtime.InteropServices.Marshal.GetComInterfaceForObject(this, typeof(IxveVo.vdCommand));
-                return l.ToInt32();
+                return unchecked((int)l.ToInt64());
             }
         }
 
