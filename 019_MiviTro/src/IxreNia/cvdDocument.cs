@@ -1458,13 +1458,13 @@ namespace IxreNia
                 string val = value.ToLower(CultureInfo.InvariantCulture);
                 if (val.StartsWith("dwg") || val.StartsWith("dxf"))
                 {
-                    // "2010" is tested before "10" cannot matter here, because EndsWith("10") is
-                    // checked first. "dxf2010" therefore resolves to DXF10.
-                    if (val.EndsWith("10"))
+                    // The short "10" and "13" endings exclude "2010" and "2013", so "dxf2010"
+                    // resolves to DXF2010.
+                    if (val.EndsWith("10") && !val.EndsWith("2010"))
                         this.Wrapper.Version = "DXF10";
                     else if (val.EndsWith("11"))
                         this.Wrapper.Version = "DXF11";
-                    else if (val.EndsWith("13"))
+                    else if (val.EndsWith("13") && !val.EndsWith("2013"))
                         this.Wrapper.Version = "DXF13";
                     else if (val.EndsWith("14"))
                         this.Wrapper.Version = "DXF14";
