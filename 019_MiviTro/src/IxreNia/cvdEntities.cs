@@ -560,13 +560,15 @@ namespace IxreNia
 
 		/// <summary>
 		/// The source is removed before the destination index is looked up, so that index already
-		/// reflects the shortened list. If either figure is missing, the -1 index goes straight to
-		/// RemoveAt/InsertAt. Always returns true.
+		/// reflects the shortened list. If the destination is missing, nothing moves and false is
+		/// returned; a missing source's -1 index goes straight to RemoveAt. Otherwise returns true.
 		/// </summary>
 		public bool MoveBefore(IxveVo.vdFigure sourceObj, IxveVo.vdFigure destObj)
 		{
 			IxveVo.vdFigure cfig = sourceObj;
 			int ind0 = this.GetItemIndex(sourceObj);
+			if (this.GetItemIndex(destObj) < 0)
+				return false;
 			this.Wrapper.RemoveAt(ind0);
 			int ind1 = this.GetItemIndex(destObj);
 			this.Wrapper.InsertAt(ind1, cfig.WrapperObject);
