@@ -29,7 +29,7 @@ namespace IxreNia {
 		/// <summary>
 		/// Truncates the IUnknown pointer to 32 bits.
 		/// </summary>
-		public int objectptr => Marshal.GetIUnknownForObject(Wrapper).ToInt32();
+		public int objectptr => unchecked((int)Marshal.GetIUnknownForObject(Wrapper).ToInt64());
 
 		public double this[short Index0, short Index1]
 		{
