@@ -45,10 +45,10 @@ namespace IxreNia
 		{
 			get 
 			{
-				// ToInt32 truncates on 64-bit processes. The IUnknown reference obtained here is
-				// never released.
+				// The pointer is truncated to 32 bits on 64-bit processes. The IUnknown reference
+				// obtained here is never released.
 				IntPtr handle = System.Runtime.InteropServices.Marshal.GetIUnknownForObject(Wrapper);
-				return handle.ToInt32();
+				return unchecked((int)handle.ToInt64());
 			}
 		}
 
