@@ -94,8 +94,8 @@ namespace MiviTro.Actions
             // The direction is judged from the first two vertices only.
             if (retpts.Count < 2)
                 return;
-            gPoint pt1 = Render.CurrentMatrix.Transform(retpts[0]);
-            gPoint pt2 = Render.CurrentMatrix.Transform(retpts[1]);
+            gPoint pt1 = retpts[0];
+            gPoint pt2 = retpts[1];
             // As with the rectangle, a first stroke right to left or straight up or down gives
             // crossing.
             if (pt1.x >= pt2.x)
