@@ -431,7 +431,7 @@ namespace MiviTro.Actions
 												// FixArcOsnapExtension; the sign of d sets the
 												// direction, and len / Radius turns the typed length
 												// into radians.
-												res_pt=m1.Transform(arc.Center.Polar((Math.Abs(d) + (d < 0 ? -1 : 1) * len / arc.Radius), arc.Radius));
+												res_pt=w2u.Transform(m1.Transform(arc.Center.Polar((Math.Abs(d) + (d < 0 ? -1 : 1) * len / arc.Radius), arc.Radius)));
 											}
 											else
 												return false;
@@ -808,7 +808,7 @@ namespace MiviTro.Actions
                                             var d = FixArcOsnapExtension(op, null, ref allowDiffAngle, ref ArcExtensionDefaultMinAngle);
                                             IArcSegment arc = op.ObjectSnap as IArcSegment;
 											Matrix m1= arc.ECSMatrix.GetInvertion() * op.Object2World;
-											res_pt=m1.Transform(arc.Center.Polar((Math.Abs(d) + (d < 0 ? -1 : 1) * len / arc.Radius), arc.Radius));
+											res_pt=w2u.Transform(m1.Transform(arc.Center.Polar((Math.Abs(d) + (d < 0 ? -1 : 1) * len / arc.Radius), arc.Radius)));
 										}
 										else
 											return false;
