@@ -1209,13 +1209,13 @@ namespace MiviTro.Actions
                     // degrees.
                     polarTrackStr = string.Format("{0} :", GlobalizedDictionary.Dictionary["Polar"]) + lunits.FormatDecimalPrecision(dist, 4, LUnits.LZeroSuppression.DecimalTrailing) + "<" + aunits.FormatAngle(angle, aunits.Precision, AUnits.AZeroSuppression.Trailing) + " ";
 
-                    // The cancel flag is shared with OnDraw. It is reset here so that a polar
-                    // tooltip veto cannot suppress the action drawing.
+                    // The cancel flag is shared with OnDraw. It is reset around the tooltip event
+                    // so that a polar tooltip veto cannot suppress the action drawing.
                     cancel = false;
                     if (idoc != null) idoc.DocProperties.RaisePolaTrackToolTip(firstUCSPoint, SecondUCSPoint, ref polarTrackStr, ref cancel);
                     // A tooltip handler can cancel the text by setting cancel to true. It can also
                     // change polarTrackStr through the ref parameter.
-                    if (cancel) polarTrackStr = "";
+                    if (cancel) { polarTrackStr = ""; cancel = false; }
                 }
                 RaiseOnDrawAction(this, false, ref cancel);
 
