@@ -1958,6 +1958,7 @@ namespace MiviTro.Actions
                     if (cancel)
                         before = "";
                 }
+                cancel = false;
                 RaiseOnDrawAction(this, false, ref cancel);
                 if (cancel == false)
                 {
