@@ -11,14 +11,15 @@ namespace MiviTro.Advanced
         public static ObjectForIdResult GetSegements_For(IObjectForId segment, int fromInclusive, int toExclusive)
         {
             ObjectForIdResult res = ObjectForIdResult.Successed;
-            // Segments run concurrently and each one overwrites res with no lock, so the returned
-            // value comes from whichever segment finished last, not always the Break. state.Break
+            // Segments run concurrently; only a Break is written to res, so a segment that
+            // finishes later with Successed cannot hide it. state.Break
             // still lets lower indices that already started finish.
             Parallel.For(fromInclusive, toExclusive, (ii, state) =>
             {
-                res = segment.Evaluate(ii);
-                if (res == ObjectForIdResult.Break)
+                ObjectForIdResult r = segment.Evaluate(ii);
+                if (r == ObjectForIdResult.Break)
                 {
+                    res = ObjectForIdResult.Break;
                     state.Break();
                 }
             });
