@@ -46,7 +46,7 @@ namespace MiviTro.Advanced.Render
                 // Break.
                 toExclusive = Math.Min(toExclusive + ForSectionSize, NItems);
             }
-            while(res != ObjectForIdResult.Break && toExclusive < NItems);
+            while(res != ObjectForIdResult.Break && fromInclusive < NItems);
             return res;
         }
     }
