@@ -1,3 +1,4 @@
+using System;
 using MiviTro.Generics;
 using MiviTro.Geometry;
 using MiviTro.Render;
@@ -148,9 +149,9 @@ namespace MiviTro.DrawElements
                 if (status == vdRender.DrawStatus.Break) break;
                 has4 = fr.Is4Indexes();
                 // Indexes are converted to 0-based. A triangle repeats its first point as the
-                // fourth corner and hides that last edge. Negative indexes are passed straight in
-                // here, so the records must hold positive indexes, or a point read will fail.
-                render.DrawFace4(fr,mPoints[fr.Indexes[0] - 1], mPoints[fr.Indexes[1] - 1], mPoints[fr.Indexes[2] - 1], has4 ? mPoints[fr.Indexes[3] - 1] : mPoints[fr.Indexes[0] - 1],
+                // fourth corner and hides that last edge. The sign of each index is dropped
+                // before the point lookup; it only carries edge visibility.
+                render.DrawFace4(fr,mPoints[Math.Abs(fr.Indexes[0]) - 1], mPoints[Math.Abs(fr.Indexes[1]) - 1], mPoints[Math.Abs(fr.Indexes[2]) - 1], has4 ? mPoints[Math.Abs(fr.Indexes[3]) - 1] : mPoints[Math.Abs(fr.Indexes[0]) - 1],
                     fr.GetVisibilityAt(0), fr.GetVisibilityAt(1), fr.GetVisibilityAt(2), has4 ? fr.GetVisibilityAt(3) : false);
             }
             return status;
