@@ -278,7 +278,7 @@ namespace MiviTro.DrawElements
                         // This counts the scan lines the polygon would need. Past maxItems the
                         // pattern is treated as solid. Example: height 1000 over a step of 1 is
                         // 1000 lines, more than 500.
-                        if ((minmax.y - minmax.x) / offset.y > maxItems)
+                        if (Math.Abs((minmax.y - minmax.x) / offset.y) > maxItems)
                             return true;
                     }
                 }
@@ -406,6 +406,13 @@ namespace MiviTro.DrawElements
 
                     vdArray<gPoints> inpts = new vdArray<gPoints>();
                     inpts.AddItem(inputAux);
+                    if (operationFlag.Count == 0)
+                    {
+                        foreach (var ent in Childs)
+                        {
+                            operationFlag.AddItem(ClippingOperation.XOr);
+                        }
+                    }
                     mClippingObject = getCountoursPolygonObject(inpts, operationFlag, true);
 
                     mPolygonsTriangle = PolygonClipper.getCountoursTriangles(mClippingObject, inpts);
