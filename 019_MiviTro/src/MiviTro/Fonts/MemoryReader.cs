@@ -114,7 +114,7 @@ namespace MiviTro.Fonts
             ushort b = x;
             // The top two bits give the whole part, and the low 14 bits are divided by 16384. For
             // example, 0x6000 gives 1 + 8192/16384, which is 1.5.
-            return (b >> 14) + (((double)(b & 0x3FFF)) / 16384);
+            return (((short)b) >> 14) + (((double)(b & 0x3FFF)) / 16384);
         }
         #region public properties
         public int Position
@@ -125,7 +125,7 @@ namespace MiviTro.Fonts
             }
             set
             {
-                if (value >= mFontbytes.Length || value < 0)
+                if (value > mFontbytes.Length || value < 0)
                     throw new System.Exception("Stream reading Error.");
                 this._memoryPosition = value;
             }
