@@ -22,6 +22,24 @@ namespace MiviTro.Generics
         private IvdValueTypeCollection mValueTyleCollection = null;
 
         /// <summary>
+        /// List entry for a value-type item that keeps its index in the collection.
+        /// </summary>
+        private class ValueTypeListItem
+        {
+            public readonly object Value;
+            public readonly int Index;
+            public ValueTypeListItem(object value, int index)
+            {
+                Value = value;
+                Index = index;
+            }
+            public override string ToString()
+            {
+                return Value.ToString();
+            }
+        }
+
+        /// <summary>
         /// <para>Constractor.</para>
         /// <para>ctor.</para>
         /// </summary>
@@ -126,12 +144,14 @@ namespace MiviTro.Generics
             }
             else if (mValueTyleCollection != null)
             {
+                int vi = 0;
                 foreach (object h in mValueTyleCollection)
                 {
                     if (!(h is IvdDeleted && ((IvdDeleted)h).Deleted))
                     {
-                        listBox.Items.Add(h);
+                        listBox.Items.Add(new ValueTypeListItem(h, vi));
                     }
+                    vi++;
                 }
             }
 
@@ -151,7 +171,7 @@ namespace MiviTro.Generics
             {
                 // Value-type items are wrapped so the grid shows one editable Value text property.
                 // The wrapper holds the new value after an edit.
-                propertyGrid.SelectedObject = new WrapObj(listBox.SelectedItem);
+                propertyGrid.SelectedObject = new WrapObj(listBox.SelectedItem is ValueTypeListItem ? ((ValueTypeListItem)listBox.SelectedItem).Value : listBox.SelectedItem);
                 return;
             }
             if (listBox.SelectedItem is CollectionListItem)
@@ -168,9 +188,13 @@ namespace MiviTro.Generics
             if (propertyGrid.SelectedObject is WrapObj)
             {
                 v = ((WrapObj)propertyGrid.SelectedObject).Wrapper;
-                // The edited value is written back to the collection at the selected list index.
+                // The edited value is written back to the collection at the selected item's collection index.
                 if (mValueTyleCollection != null)
-                    mValueTyleCollection.SetValue(index, v);
+                {
+                    int ci = ((ValueTypeListItem)listBox.SelectedItem).Index;
+                    mValueTyleCollection.SetValue(ci, v);
+                    v = new ValueTypeListItem(v, ci);
+                }
             } 
             // Removing and reinserting makes the list box redraw the item's text. Reselecting
             // keeps the grid on the same item.
