@@ -247,11 +247,11 @@ namespace MiviTro.Geometry
         /// </summary>
         private static ApolloniusCircle FindApollonianCircle(ApolloniusCircle c1, ApolloniusCircle c2, ApolloniusCircle c3, int s1, int s2, int s3)
         {
-            // When c1 and c2 share an x or a y coordinate, c2 and c3 are swapped, and then c1 and
+            // When c1 and c2 share an x coordinate, c2 and c3 are swapped, and then c1 and
             // c2 if needed, so that the differences used below are not near zero. Each sign moves
             // with its own circle, so the tangency kind chosen for each input circle is unchanged.
             var e = Globals.DefaultLinearEquality;
-            if (Math.Abs(c2.Center.x - c1.Center.x) < e || Math.Abs(c2.Center.y - c1.Center.y) < e)
+            if (Math.Abs(c2.Center.x - c1.Center.x) < e)
             {
                 var tc = c2;
                 c2 = c3;
@@ -261,7 +261,7 @@ namespace MiviTro.Geometry
                 s3 = ts;
             }
 
-            if (Math.Abs(c2.Center.x - c3.Center.x) < e || Math.Abs(c2.Center.y - c3.Center.y) < e)
+            if (Math.Abs(c2.Center.x - c3.Center.x) < e)
             {
                 var tc = c2;
                 c2 = c1;
@@ -427,27 +427,25 @@ namespace MiviTro.Geometry
 
 
             gPoint center = new gPoint();
-            // x and y both lie on l2, so the foot on line x-y is the nearest point of l2. The
-            // radius, taken as the distance from the center to that foot, is therefore the
-            // distance to l2.
+            // The radius is the distance from the center to l2, so no corner point is needed.
             if (Globals.IntersectionLL2D(Bisector1.StartPoint, Bisector1.EndPoint, Bisector2.StartPoint, Bisector2.EndPoint, center) != 0)
             {
-                var c = Globals.LineNearestTo(x, y, center, false);
+                var c = center.DistanceFromLine(l2.StartPoint, l2.EndPoint);
                 arr.AddItem(new ApolloniusCircle(center, c));
             }
             if (Globals.IntersectionLL2D(Bisector3.StartPoint, Bisector3.EndPoint, Bisector2.StartPoint, Bisector2.EndPoint, center) != 0)
             {
-                var c = Globals.LineNearestTo(x, y, center, false);
+                var c = center.DistanceFromLine(l2.StartPoint, l2.EndPoint);
                 arr.AddItem(new ApolloniusCircle(center, c));
             }
             if (Globals.IntersectionLL2D(Bisector3.StartPoint, Bisector3.EndPoint, Bisector4.StartPoint, Bisector4.EndPoint, center) != 0)
             {
-                var c = Globals.LineNearestTo(x, y, center, false);
+                var c = center.DistanceFromLine(l2.StartPoint, l2.EndPoint);
                 arr.AddItem(new ApolloniusCircle(center, c));
             }
             if (Globals.IntersectionLL2D(Bisector1.StartPoint, Bisector1.EndPoint, Bisector4.StartPoint, Bisector4.EndPoint, center) != 0)
             {
-                var c = Globals.LineNearestTo(x, y, center, false);
+                var c = center.DistanceFromLine(l2.StartPoint, l2.EndPoint);
                 arr.AddItem(new ApolloniusCircle(center, c));
             }
 
@@ -892,6 +890,7 @@ namespace MiviTro.Geometry
 
             foreach (ApolloniusCircle helper in helperCircles)
             {
+                if (helper.Center.DistanceFromLine(throughPoint.StartPoint, throughPoint.EndPoint) > helper.Radius) continue;
                 var int1 = Intersect1(throughPoint, helper);
                 var int2 = Intersect2(throughPoint, helper);
                 var radiusLine1 = new ApolloniusLine(int1, helper.Center);
