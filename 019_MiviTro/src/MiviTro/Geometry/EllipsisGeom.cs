@@ -457,7 +457,7 @@ namespace MiviTro.Geometry
 			double maxCoef = Math.Max(Math.Abs(coef4), Math.Max(Math.Abs(coef3), Math.Max(Math.Abs(coef2), Math.Max(Math.Abs(coef1), Math.Abs(coef0)))));
 			double minCoef = Math.Min(Math.Abs(coef4), Math.Min(Math.Abs(coef3), Math.Min(Math.Abs(coef2), Math.Min(Math.Abs(coef1), Math.Abs(coef0)))));
 			double maxLog = Math.Log10(maxCoef);
-			double minLog = Math.Log10(minCoef);
+			double minLog = minCoef > 0.0 ? Math.Log10(minCoef) : maxLog;
 			// Coefficients are divided by a power of ten midway between the largest and smallest
 			// magnitudes. E.g. magnitudes 1e12 and 1e2 give a log sum of 14 and an exponent of 7,
 			// so the spread becomes 1e5 to 1e-5. The cast truncates the sum before the integer
@@ -828,9 +828,9 @@ namespace MiviTro.Geometry
 			bool sameRatio = Globals.AreEqualLength(Math.Abs(Minor1 / Major1 - Minor2 / Major2), 0.0);
 			double rotationDiff = Math.Abs(rotation1 - rotation2);
 			Globals.FixAngle(rotationDiff);
-			bool aligned = Globals.AreEqualAngle(rotationDiff, 0.0) || Globals.AreEqualAngle(rotationDiff, 1.5707963267948);
+			bool aligned = Globals.AreEqualAngle(rotationDiff, 0.0);
 			// No points are reported for concentric ellipses with equal axis ratio whose rotations
-			// differ by 0° or 90°.
+			// differ by 0°.
 			if (sameCenter && sameRatio && aligned)
 			{
 				return result;
