@@ -769,7 +769,7 @@ namespace MiviTro.Geometry.Extras
                         intersection.next = next1;
                         next1.prev = intersection;
 
-                        tmp1 = next1;
+                        tmp1 = intersection;
                         if (buf2_addpoints)
                         {
                             //add vertex to poly b
