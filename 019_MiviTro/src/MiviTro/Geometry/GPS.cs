@@ -549,11 +549,8 @@ namespace MiviTro.Geometry
 
 				ellString=ellipsoid;
 				ell=ELLIPSOID.FromStringEX(ellString);
-				// Matrices are built before the conversion delegates are swapped, using whatever
-				// delegate was set before. The fit therefore depends on the previous projection
-				// type.
-				UpdateMatrixes();
-
+				// Matrices are built after the conversion delegates are set, so the fit uses the
+				// conversion of this projection type.
 				if (!ell.IsSpherical)
 				{
 					NorthingEastingToLatitudeLongitudeFunc 
@@ -568,6 +565,7 @@ namespace MiviTro.Geometry
 					LatitudeLongitudeToNorthingEastingFunc
 						=new LatitudeLongitudeToNorthingEastingDelegate(Spherical_Conversion.LatitudeLongitudeToNorthingEasting);
 				}
+				UpdateMatrixes();
 			}
 			#endregion
 
@@ -579,7 +577,7 @@ namespace MiviTro.Geometry
 			public GPS_MAP Clone()
 			{
 				GPS_MAP gm=new GPS_MAP();
-				gm.FromString(this.ToString());
+				gm.FromString(this.ToString("0.0000000000"));
 				return(gm);
 			}
 			[ScriptSerialize,Browsable(false)]
@@ -652,7 +650,10 @@ namespace MiviTro.Geometry
 			/// <returns>A new Matrix object.</returns>
 			public Matrix CreateMatrixTransformation(gPoint p1, gPoint p2, GPS_POSITION gp1, GPS_POSITION gp2)
 			{
-				return (this.GPS_MatrixMap_WorldDUToNorthingEasting(ell,gp1,gp2,p1,p2)*NE2world);
+				double zcm=ell.zcm;
+				Matrix ret=this.GPS_MatrixMap_WorldDUToNorthingEasting(ell,gp1,gp2,p1,p2)*NE2world;
+				ell.zcm=zcm;
+				return (ret);
 			}
 			/// <summary>
 			/// Similarity fit from two reference points. Example: world points 0,0 and 10,0 against
@@ -754,8 +755,7 @@ namespace MiviTro.Geometry
 			{
 				string val =ToString("0.0000000000");
 				// For named PROJCS strings only the quoted name is returned, which is also the
-				// dictionary key. This is why Clone gives up the reference points for such maps.
-				// ToString(Serializer) keeps the full text.
+				// dictionary key. Clone and ToString(Serializer) use the full text.
 				if(val.Length>=10 && string.Compare(val.Substring(0,6),"PROJCS")==0)
 				{
 					int y=val.IndexOf(',',0);
