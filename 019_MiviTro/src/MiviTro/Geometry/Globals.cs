@@ -144,7 +144,7 @@ namespace MiviTro.Geometry
 
 		public static double DefaultPointOnPlaneEquality = VD_ZERO4;	// dont change it
 		public static double DefaultTriangleToPlaneEquality = VD_ZERO8;	// dont change it
-		public static double DefaultLineToPlaneEquality = DefaultVectorEquality;		// dont change it
+		public static double DefaultLineToPlaneEquality = VD_ZERO6;		// dont change it
 
 		public static double DefaultAreaEquality = 1E-4;				// dont change it
 
