@@ -198,7 +198,12 @@ namespace MiviTro.Geometry
                 {
                     
                     gPoints pts = new gPoints();
-                    pts.AddRange(perigram);
+                    foreach (gPoint p in perigram)
+                    {
+                        gPoint c = new gPoint(p.x, p.y);
+                        c.z = p.z;
+                        pts.Add(c);
+                    }
                     // Works on a copy of the outline transformed into view space and flattened to
                     // z = 0, so the caller's points stay unchanged.
                     World2View.Transform(pts);
