@@ -214,14 +214,20 @@ namespace MiviTro.Geometry
             {
                 case LUnitType.lu_Scientific:
                     // A whole-number length is written with no decimals in the exponent form.
+                    short sciprecision = this.precision;
                     if (Globals.AreEqual(length, (int)length, equaldouble))
-                        precision = 0;
-                    formatstr = string.Format("e{0}", this.precision);
+                        sciprecision = 0;
+                    formatstr = string.Format("e{0}", sciprecision);
                     str = length.ToString(formatstr, MiviTro.Serialize.Activator.GetNumberFormat());
                     if ((this.Zeros & LZeroSuppression.DecimalLeading) > 0)
                         str = str.TrimStart(new char[] { '0' });
                     if ((this.Zeros & LZeroSuppression.DecimalTrailing) > 0 && (str.IndexOf(".", StringComparison.Ordinal) >= 0))
-                        str = str.TrimEnd(new char[] { '0' });
+                    {
+                        int epos = str.IndexOf('e');
+                        if (epos < 0)
+                            epos = str.Length;
+                        str = str.Substring(0, epos).TrimEnd(new char[] { '0' }).TrimEnd(new char[] { '.' }) + str.Substring(epos);
+                    }
                     break;
                 case LUnitType.lu_Decimal:
                     // Precision above 15 uses the round-trip format, because a fixed pattern
