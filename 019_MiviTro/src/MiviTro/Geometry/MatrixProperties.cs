@@ -185,20 +185,20 @@ namespace MiviTro.Geometry
             // Beyond ±1 through rounding this is NaN, but such values hit the ±1 branches first.
             arg2 = Math.Sqrt(1.0 - R.A20 * R.A20);
 
-            // Gimbal lock where cos(beta) is about 0; yrot is set to 0 and the remaining rotation
-            // is split over xrot and zrot.
+            // Gimbal lock where cos(beta) is about 0; yrot is set to ±90°, xrot to 0 and the
+            // remaining rotation goes to zrot.
             if (Globals.AreEqual(R.A20, -1.0, 0.0001))
             {
-                yrot = 0.0;
-                xrot = Math.Atan2(-R.A20, R.A00);
-                zrot = Math.Atan2(-R.A12, R.A11);
+                yrot = Math.PI / 2.0;
+                xrot = 0.0;
+                zrot = Globals.FixAngle(Math.Atan2(R.A12, R.A11));
                 return true;
             }
             else if (Globals.AreEqual(R.A20, 1.0, 0.0001))
             {
-                yrot = 0.0;
-                xrot = Math.Atan2(R.A20, R.A00); ;
-                zrot = Math.Atan2(R.A12, R.A11);
+                yrot = Globals.FixAngle(-Math.PI / 2.0);
+                xrot = 0.0;
+                zrot = Globals.FixAngle(Math.Atan2(-R.A12, R.A11));
                 return true;
             }
 
