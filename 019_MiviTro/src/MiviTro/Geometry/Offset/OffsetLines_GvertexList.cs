@@ -51,7 +51,7 @@ namespace MiviTro.Geometry.Offset
 			#endregion
 
 			/// <summary>
-			/// Shoelace formula with the wrap term added once more after the loop; the sign follows
+			/// Shoelace formula; the loop already includes the wrap term; the sign follows
 			/// winding.
 			/// </summary>
 			public double Area()
@@ -65,8 +65,6 @@ namespace MiviTro.Geometry.Offset
 					area += vertex.Point.x * vertex.next.Point.y;
 					area2 += vertex.Point.y * vertex.next.Point.x;
 				}
-				area += Last.Point.x * First.Point.y;
-				area2 += Last.Point.y * First.Point.x;
 				return (area2 - area) / 2.0;
 			}
 			public Box BoundingBox()
@@ -259,6 +257,8 @@ namespace MiviTro.Geometry.Offset
 						if (vn.isEndPoint && vn.next.isEndPoint)
 						{
 							vn = vn.next.next;
+							if (vn == v1)
+								break;
 							continue;
 						}
 						if (PointOnLine(vn.Point, vn.next.Point, v1.Point, PointOnLineEquality))
