@@ -86,6 +86,8 @@ namespace MiviTro.Geometry
             {
                 seg1 = (o1.ObjectSnap as ISegment);
                 seg2 = (o2.ObjectSnap as ISegment);
+                if (seg1 == null || seg2 == null)
+                    return pts;
 
                 ecs1_2_ecs2 = seg1.ECSMatrix.GetInvertion();
                 // This is the same parallel-frame check with the roles reversed: o2's frame is
@@ -260,8 +262,8 @@ namespace MiviTro.Geometry
             // identity, so GetPosition(World) returns the point unchanged.
             osn.Transform(osn.View2World);
 
-            osn.mObject2view = osn.mObject2World.Clone() as Matrix;
-            osn.mView2Object = this.mObject2view.GetInvertion();
+            osn.mObject2view = osn.Object2World.Clone() as Matrix;
+            osn.mView2Object = osn.mObject2view.GetInvertion();
             osn.mView2World = new Matrix();
             return osn;
         }
@@ -328,7 +330,7 @@ namespace MiviTro.Geometry
         /// <param name="ptcs">Coordinate System that the OsnapPoint was created.</param>
         /// <param name="objectsnap">The entity tha the OsnapPoint is assosiated with.</param>
         public OsnapPoint(gPoint pt, OsnapMode mode, Matrix object2view, Matrix object2World, PointCoordSystem ptcs, object objectsnap)
-          : this(pt, mode, object2view, object2World, ptcs, null)
+          : this(pt, mode, object2view, object2World, ptcs, objectsnap, null)
         {
 
         }
