@@ -268,10 +268,10 @@ namespace MiviTro.Geometry
             mList.Add(value, value);
             if (mMaximumItems > 0)
             {
-                // Once the list reaches the cap, the farthest item is removed (it may be the new
-                // one) and false is returned. For example, with a cap of 200 the list keeps 199
+                // Once the list exceeds the cap, the farthest item is removed (it may be the new
+                // one) and false is returned. For example, with a cap of 200 the list keeps 200
                 // items.
-                if (mList.Count >= mMaximumItems)
+                if (mList.Count > mMaximumItems)
                 {
                     mList.RemoveAt(mList.Count - 1);
                     return false;
