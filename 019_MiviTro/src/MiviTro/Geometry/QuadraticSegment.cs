@@ -52,8 +52,8 @@ namespace MiviTro.Geometry
 			{
 				if (controlPoints[controlPoints.Count-1].AreEqual(controlPoints[0],Globals.DefaultPointEquality))
 					return QPoints;
-				QPoints.Add(new gPoint(controlPoints[controlPoints.Count-1]));
 			}
+			QPoints.Add(new gPoint(controlPoints[controlPoints.Count-1]));
 			return QPoints;
 		}
 		/// <summary>
@@ -908,7 +908,7 @@ namespace MiviTro.Geometry
 				r[0]=r[0]+b[i]*c[i];
 			// r[0] comes from the alternating weights b, built from the end, with b[n]=b[n-1]=1;
 			// the remaining offsets follow by forward recurrence.
-			r[0]=r[0]/(b[0]+b[1]);
+			r[0]=n==1 ? c[0]/2 : r[0]/(b[0]+b[1]);
 			r[1] = c[0]- r[0];
 			for ( i = 1; i < n; i++ )
 				r[i + 1] = c[i] - 4 * r[i ]-r[i - 1];
