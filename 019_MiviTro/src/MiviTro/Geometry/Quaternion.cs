@@ -252,7 +252,7 @@ namespace MiviTro.Geometry
             {
                 // Matrix is symmetric, and we might have a singularity.
 
-                if ((System.Math.Abs(m.A10 + m.A01) < epsilon) && (System.Math.Abs(m.A20 + m.A02) < epsilon) && (System.Math.Abs(m.A21 + m.A12) < 0.1))
+                if ((System.Math.Abs(m.A10 + m.A01) < epsilon) && (System.Math.Abs(m.A20 + m.A02) < epsilon) && (System.Math.Abs(m.A21 + m.A12) < 0.1) && (System.Math.Abs(m.A00 + m.A11 + m.A22 - 3) < 0.1))
                 {
                     // We have  Singularity, check if matrix is identity
 
@@ -304,9 +304,17 @@ namespace MiviTro.Geometry
                 y = yy;
                 z = zz;
 
-                // Signs cannot be read from the diagonal, so one off-diagonal sign is used to flip
-                // a component.
-                if (xNeg1 && !yNeg1 && !zNeg1)
+                // Signs cannot be read from the diagonal, so off-diagonal signs are used to flip
+                // components.
+                if (!xNeg1 && !yNeg1 && !zNeg1)
+                {
+                    if (!xp)
+                        y = -y;
+                    if (!zp)
+                        z = -z;
+                }
+                else
+                    if (xNeg1 && !yNeg1 && !zNeg1)
                 {
                     if (!yp)
                         y = -y;
