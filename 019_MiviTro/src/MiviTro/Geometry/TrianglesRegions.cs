@@ -257,8 +257,8 @@ namespace MiviTro.Geometry
 
                     // Partial overlap: the overlap is cut out by moving the touching endpoints so
                     // both segments keep only their non-shared parts.
-                    if (contains1 == 2 && contains2 == 1) { seg.mp2 = s1.mp1; s1.mp1 = seg.mp2; }//new_seg(p1, p3_p1,can_see);new_seg(p3_p1,p2, visible)
-                    else if (contains1 == 1 && contains2 == 2) { seg.mp1 = s1.mp2; s1.mp2 = seg.mp1; }//new_seg(p1, p4_p2, can_see);new_seg(p4_p2,p2, visible)
+                    if (contains1 == 2 && contains2 == 1) { gPoint tmp = seg.mp2; seg.mp2 = s1.mp1; s1.mp1 = tmp; }//new_seg(p1, p3_p1,can_see);new_seg(p3_p1,p2, visible)
+                    else if (contains1 == 1 && contains2 == 2) { gPoint tmp = seg.mp1; seg.mp1 = s1.mp2; s1.mp2 = tmp; }//new_seg(p1, p4_p2, can_see);new_seg(p4_p2,p2, visible)
                     else
                     {
                         if (contains1 == 3) //p2 belongs to [p3_p1] => new_seg(p2, p3_p1, true)
