@@ -411,6 +411,8 @@ namespace MiviTro.Geometry
 			v2.Normalize();
 			double scale = 1;
 			double angledif = Globals.getAngleDir(v2.x, v2.y) - Globals.getAngleDir(v1.x, v1.y);
+			if (angledif < 0)
+				angledif += 2 * Math.PI;
 			if (!Globals.AreEqual(angledif, Math.PI / 2, Globals.DefaultLinearEquality))
 			{
 				scale = Math.Abs(1 / Math.Sin(angledif - 1.5707963267948));
@@ -522,6 +524,8 @@ namespace MiviTro.Geometry
 			v2.Normalize();
 			double scale = 1;
 			double angledif = Globals.getAngleDir(v2.x, v2.y) - Globals.getAngleDir(v1.x, v1.y);
+			if (angledif < 0)
+				angledif += 2 * Math.PI;
 			if (!Globals.AreEqual(angledif, Math.PI / 2, Globals.DefaultLinearEquality))
 			{
 				scale = Math.Abs(1 / Math.Sin(angledif - 1.5707963267948));
