@@ -53,12 +53,12 @@ namespace MiviTro.Geometry
 					if (units != null && units.lunits != null)
 					{
 						var lunits = getLunits(units.lunits);
-						// The bulge is appended directly after z, with no comma before it. The
+						// The bulge follows z, separated by a comma. The
 						// result is four fixed decimals of the bulge.
 						str =
 							 lunits.FormatLength(v.x) + "," +
 							 lunits.FormatLength(v.y) + "," +
-							 lunits.FormatLength(v.z) + lunits.FormatDecimalPrecision(v.Bulge, 4);
+							 lunits.FormatLength(v.z) + "," + lunits.FormatDecimalPrecision(v.Bulge, 4);
 					}
 					else
 					{
@@ -66,7 +66,7 @@ namespace MiviTro.Geometry
 						str =
 							lunits.FormatLength(v.x) + "," +
 							lunits.FormatLength(v.y) + "," +
-							lunits.FormatLength(v.z) +
+							lunits.FormatLength(v.z) + "," +
 							lunits.FormatDecimalPrecision(v.Bulge, 4);
 					}
 					return str;
