@@ -172,6 +172,20 @@ namespace MiviTro.Professional.ActionUtilities
 
     internal static class CompareDocuments
     {
+        /// <summary>
+        /// Closes and undoes the undo groups opened on d1 and d2, and gives back their meters.
+        /// </summary>
+        private static void restoreSources(vdDocument d1, vdDocument d2, ProgressMeter m, ProgressMeter m2)
+        {
+            d2.UndoHistory.StoreUndoGroup(false);
+            d2.UndoHistory.Undo();
+            d2.UndoHistory.PopEnable();
+            d1.UndoHistory.StoreUndoGroup(false);
+            d1.UndoHistory.Undo();
+            d1.UndoHistory.PopEnable();
+            d1.InternalSetMeterProgress(m);
+            d2.InternalSetMeterProgress(m2);
+        }
      
         /// <summary>
         /// Builds a new drawing in doc that overlays d1 and d2 as two block inserts, colours each
@@ -263,10 +277,16 @@ namespace MiviTro.Professional.ActionUtilities
 
             vdDocument doc1 = null, doc2 = null;
             try { doc1 = d1.CreateFromSelection(sel1); }
-            catch { return -1; }
-            try { doc2 = d2.CreateFromSelection(sel2); }
-            catch { return -1; }
-            if (doc1 == null || doc2 == null) return -1;
+            catch { doc1 = null; }
+            try { if (doc1 != null) doc2 = d2.CreateFromSelection(sel2); }
+            catch { doc2 = null; }
+            if (doc1 == null || doc2 == null)
+            {
+                if (doc1 != null) doc1.Dispose();
+                if (doc2 != null) doc2.Dispose();
+                restoreSources(d1, d2, m, m2);
+                return -1;
+            }
             ProgressMeter m11 = doc1.InternalSetMeterProgress(doc.MeterProgress);
             ProgressMeter m22 = doc2.InternalSetMeterProgress(doc.MeterProgress);
             // doc is cleared. Undo stays off and modify events stay frozen until the matching pops
