@@ -755,7 +755,8 @@ namespace MiviTro.Professional.ActionUtilities
             var fullfill = fillangle;
 
             TimeStart(Document, selections.Count * items);
-            for (int i = 0; i < items; i++)
+            int copies = (Math.Abs(Math.Abs(fullfill) - 2 * Math.PI) < 1e-9) ? items - 1 : items;
+            for (int i = 0; i < copies; i++)
             {
                 Matrix m = new Matrix();
                 m.Multiply(Document.World2UserMatrix);
