@@ -371,6 +371,7 @@ namespace MiviTro.Professional.ActionUtilities
                         block1.Deleted = false;
                     }
                     else {
+                        this.Document.UndoHistory.StoreUndoGroup(false, "XREF");
                         throw new vdGeneralException("Cannot attach , Blockname present.");
                     }
                 }
