@@ -278,10 +278,14 @@ namespace MiviTro.Professional.ActionUtilities
                         vdLine line1 = selset2[0] as vdLine;
                         vdLine line2 = selset2[1] as vdLine;
 
-                        // This exit happens after the undo group has been opened, and that group
-                        // is not closed on this path.
+                        // This exit happens after the undo group has been opened, so that group
+                        // is closed before leaving on this path.
                         if (line1 == null || line2 == null)
+                        {
+                            if (Document != null)
+                                Document.UndoHistory.StoreUndoGroup(false);
                             goto _3;
+                        }
 
                         line1.Invalidate();
                         line2.Invalidate();
@@ -873,8 +877,18 @@ namespace MiviTro.Professional.ActionUtilities
                     Prompt("Select Edges:");
                     gPoint mppoint;
                     // The action takes a pixel position, so the pick point goes user → world →
-                    // screen. This relies on point from the interactive polyface pick; with a
-                    // passed polyface it stays null.
+                    // screen. This uses point from the interactive polyface pick; with a
+                    // passed polyface the user picks the point here first.
+                    if (point == null)
+                    {
+                        point = Document.ActionUtility.getUserPoint() as gPoint;
+                        if (point == null)
+                        {
+                            Prompt(null);
+                            Document.GlobalRenderProperties.SelectionPreview = selprev;
+                            goto _EndCmd;
+                        }
+                    }
                     mppoint = Document.World2PixelMatrix.projectTransform(
                       Document.User2WorldMatrix.Transform(point));
 
