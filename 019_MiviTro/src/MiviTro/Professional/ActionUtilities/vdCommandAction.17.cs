@@ -183,7 +183,7 @@ namespace MiviTro.Professional.ActionUtilities
                     Inds = action.Value as Int32Array;
                     // Inds comes straight from action.Value. If the selection returns something
                     // that is not an Int32Array, it is null here.
-                    if (Inds.Count != 0)
+                    if (Inds != null && Inds.Count != 0)
                     {
                         this.Document.GlobalRenderProperties.SelectionPreview = selPreview;
                         //extrude normal
@@ -498,12 +498,12 @@ namespace MiviTro.Professional.ActionUtilities
                     if (tmpCrv != null && !_continue && _checkValid)
                     {
                         bool thkVal = this.CmdThickness(tmpCrv, null, false);
-                        if (thkVal)
+                        if (thkVal && tmpCrv.Thickness != 0)
                         {
                             // The extruded copy is made 0.001 longer than the curve's thickness,
                             // in the same direction. Thickness / |Thickness| gives the sign: for
-                            // example, a thickness of -5 becomes -5.001. A zero thickness gives
-                            // NaN here.
+                            // example, a thickness of -5 becomes -5.001. A zero thickness does
+                            // not reach this point.
                             double deltaThickness = 0.001;
                             vdCurve pl = tmpCrv.Clone(Document) as vdCurve;
                             pl.Thickness = tmpCrv.Thickness + deltaThickness * (Math.Abs(tmpCrv.Thickness) / tmpCrv.Thickness);
@@ -737,9 +737,9 @@ namespace MiviTro.Professional.ActionUtilities
                                 gPoint p = act.Value as gPoint;
                                 gPoint pt1 = Document.View2WorldMatrix.Transform(p);
                                 Box box = new Box();
-                                // The box uses pt as the user returned it, while the window action
-                                // was given pt0 after the user-to-world transform.
-                                box.AddPoint(pt);
+                                // The box uses pt0, the same world point the window action was
+                                // given after the user-to-world transform.
+                                box.AddPoint(pt0);
                                 box.AddPoint(pt1);
 
                                 gPoints gps = box.TogPoints();
