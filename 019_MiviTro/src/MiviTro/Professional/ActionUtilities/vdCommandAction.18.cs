@@ -153,12 +153,12 @@ namespace MiviTro.Professional.ActionUtilities
                         {
                             gPoint p2 = action1.Value as gPoint;
                             // The second corner comes back in view coordinates and is converted to
-                            // world coordinates here. The first corner is added to the box without
-                            // conversion.
+                            // world coordinates here. The first corner is added to the box in
+                            // world coordinates.
                             gPoint UCSp2 = this.Document.View2WorldMatrix.Transform(p2);
                             gPoints gPoints = new gPoints();
                             Box box1 = new Box();
-                            box1.AddPoint(Picked);
+                            box1.AddPoint(p1);
                             box1.AddPoint(UCSp2);
                             // The box corners become a closed point path. ExtendWithPath then
                             // treats it as a fence, so only curves that cross the window outline
