@@ -417,8 +417,8 @@ namespace MiviTro.Professional.ActionUtilities
                     bool rc = false;
                     gPoint insPoint = null;
                     // Each keyword the user picks changes one setting and loops back to the
-                    // insertion prompt. Only a point or a cancel leaves the loop. If the insertion
-                    // point is neither picked nor a gPoint, the loop has no exit.
+                    // insertion prompt. Only a point or a cancel leaves the loop. An insertion
+                    // point that is not picked leaves the loop at once.
                     while (true)
                     {
                         if (isH) align = GlobalizedDictionary.Dictionary["horizontal"];
@@ -528,7 +528,7 @@ namespace MiviTro.Professional.ActionUtilities
                             }
 
                         }
-                        else if (InsertionPoint is gPoint)
+                        else
                         {
                             break;
                         }
@@ -661,7 +661,11 @@ namespace MiviTro.Professional.ActionUtilities
             {
                 // The save dialog overwrites the version with the format the user chooses in it.
                 fileName = Document.GetSaveFileNameDlg("", out version);
-                if (fileName == null) goto ERROR;
+                if (fileName == null)
+                {
+                    Document.UndoHistory.StoreUndoGroup(false, "EXPORTLAYOUTTOMODEL");
+                    goto ERROR;
+                }
             }
             else
             {
