@@ -112,6 +112,8 @@ public sealed partial class vdCommandAction :
                     Case = 2;
                 else if ((fig1 is vdCircle) ^ (fig2 is vdCircle) ^ (fig3 is vdCircle))
                     Case = 3;
+                if (!(fig1 is vdLine || fig1 is vdCircle) || !(fig2 is vdLine || fig2 is vdCircle) || !(fig3 is vdLine || fig3 is vdCircle))
+                    Case = -1;
 
                 // Case stays -1 when some figure is a curve other than a line, circle or arc. The
                 // command then reports an error.
