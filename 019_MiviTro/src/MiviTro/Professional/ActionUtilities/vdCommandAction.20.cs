@@ -186,12 +186,14 @@ namespace MiviTro.Professional.ActionUtilities
                             {
                                 Document.Model.Entities.AddItem(np);
                                 np.Invalidate();
+                                if (Document != null) Document.RaiseActionEnd("CmdGenerate3dPathSection");
+                                return true;
                             }
                         }
                     }
             }
-        // The success path also falls through to this label, so this method always raises an
-        // action error and returns false, even after the mesh has been added.
+        // Reached when any input is missing or the mesh could not be generated; raises an
+        // action error and returns false.
         ferror:;
             if (Document != null) Document.RaiseActionError("CmdGenerate3dPathSection");
             return false;
