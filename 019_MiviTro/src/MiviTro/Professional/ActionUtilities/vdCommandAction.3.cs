@@ -1034,6 +1034,7 @@ namespace MiviTro.Professional.ActionUtilities
                 Document.Prompt(null);
                 if ((strText == null) || (strText == ""))
                 {
+                    Document.UndoHistory.StoreUndoGroup(false, "AddLeader");
                     Document.RaiseActionEnd("CmdLeader");
                     return true;
                 }
@@ -1044,7 +1045,7 @@ namespace MiviTro.Professional.ActionUtilities
                         Document.Prompt("Leader's Next Line:");
                         string strText2 = Document.ActionUtility.getUserString();
                         Document.Prompt(null);
-                        if (strText2 == null)
+                        if ((strText2 == null) || (strText2 == ""))
                             break;
                         strText = strText + @"\N" + strText2;
                     }
@@ -1055,11 +1056,13 @@ namespace MiviTro.Professional.ActionUtilities
                 strText = (string)Text;
             else
             {
+                Document.UndoHistory.StoreUndoGroup(false, "AddLeader");
                 Document.RaiseActionError("CmdLeader");
                 return false;
             }
             if ((strText == null) || (strText == ""))
             {
+                Document.UndoHistory.StoreUndoGroup(false, "AddLeader");
                 Document.RaiseActionEnd("CmdLeader");
                 return true;
             }
@@ -1092,6 +1095,7 @@ namespace MiviTro.Professional.ActionUtilities
             Document.ActionDrawFigure(MText);
             //redraw the leader
             Document.ActionDrawFigure(LD);
+            Document.RaiseActionEnd("CmdLeader");
             return true;
         }
 		#endregion
