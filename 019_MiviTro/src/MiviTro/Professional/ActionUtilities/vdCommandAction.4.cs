@@ -724,13 +724,12 @@ namespace MiviTro.Professional.ActionUtilities
                 foreach (gPoint destPoint in vArrApply)
                 {
                     destPt = Document.User2WorldMatrix.Transform(destPoint);
-                    // basePt is transformed again on each pass through this loop, so with more
-                    // than one destination, or with Multicopy, later offsets are measured from a
-                    // point that has already been transformed.
-                    basePt = Document.User2WorldMatrix.Transform(basePt);
-                    double dX = destPt.x - basePt.x;
-                    double dY = destPt.y - basePt.y;
-                    double dZ = destPt.z - basePt.z;
+                    // basePt stays in user coordinates; its world position is taken on each pass
+                    // through this loop, so every offset is measured from the same point.
+                    gPoint worldBasePt = Document.User2WorldMatrix.Transform(basePt);
+                    double dX = destPt.x - worldBasePt.x;
+                    double dY = destPt.y - worldBasePt.y;
+                    double dZ = destPt.z - worldBasePt.z;
                     Matrix tmp = new Matrix();
                     tmp.TranslateMatrix(dX, dY, dZ);
 
