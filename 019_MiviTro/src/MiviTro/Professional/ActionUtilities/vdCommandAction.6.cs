@@ -451,12 +451,12 @@ namespace MiviTro.Professional.ActionUtilities
                     vdFigure fig = Document.ActiveLayOut.GetInnerEntityFromPoint(out transf, out baseFigure, ctp_point, Document.GlobalRenderProperties.PickSizeScaled, false);
                     if (fig is vdMText)
                     {
-                        // The undo group is opened before the lock check. A locked layer jumps to
-                        // failed with the group still open.
-                        Document.UndoHistory.StoreUndoGroup(true, "EditTxT");
+                        // The lock check runs before the undo group is opened, so a locked layer
+                        // jumps to failed with no group open.
                         vdMText vdmtext = fig as vdMText;
                         if (vdmtext.Layer.Lock)
                             goto failed;
+                        Document.UndoHistory.StoreUndoGroup(true, "EditTxT");
                         baseFigure.Invalidate();
                         vdmtext.visibility = vdFigure.VisibilityEnum.Invisible;
                         vdmtext.Update();
@@ -511,10 +511,10 @@ namespace MiviTro.Professional.ActionUtilities
                     }
                     if (fig is vdText)
                     {
-                        Document.UndoHistory.StoreUndoGroup(true, "EditTxT");
                         vdText vdtext = fig as vdText;
                         if (vdtext.Layer.Lock)
                             goto failed;
+                        Document.UndoHistory.StoreUndoGroup(true, "EditTxT");
                         baseFigure.Invalidate();
                         vdtext.visibility = vdFigure.VisibilityEnum.Invisible;
                         vdtext.Update();
@@ -562,12 +562,11 @@ namespace MiviTro.Professional.ActionUtilities
                         }
 
 
-                        // On failure this branch jumps out before the undo group is closed, unlike
-                        // the vdMText branch above, which closes the group first and then checks
-                        // the result.
+                        // Like the vdMText branch above, this branch closes the group first and
+                        // then checks the result.
+                        Document.UndoHistory.StoreUndoGroup(false, "EditTxT");
                         if (ret != StatusCode.Success)
                             goto failed;
-                        Document.UndoHistory.StoreUndoGroup(false, "EditTxT");
                         if (raiseEvents == true)
                             if (Document != null)
                                 Document.RaiseActionEnd("CmdEditTxT");
@@ -588,7 +587,7 @@ namespace MiviTro.Professional.ActionUtilities
                 }
 
                 vdDimension foundDim = foundFigure as vdDimension;
-                if (foundDim != null)
+                if (foundDim != null && intersectionPoint != null)
                 {
                     gPoint st = Document.User2WorldMatrix.Transform(intersectionPoint);
                     gPoint pt = Document.World2PixelMatrix.Transform(st);
@@ -598,18 +597,20 @@ namespace MiviTro.Professional.ActionUtilities
                     foundCol.AddItem(foundDim);
                     vdArray<vdFigure> foundFigs = new vdArray<vdFigure>();
                     vdArray<Matrix> transf = new vdArray<Matrix>();
-                    Document.ActiveLayOut.GetInnerEntitiesListFromPoint(Document.ActiveLayOut.Entities, ctp_point, Document.GlobalRenderProperties.PickSizeScaled, out foundFigs,out transf, false);
+                    Document.ActiveLayOut.GetInnerEntitiesListFromPoint(foundCol, ctp_point, Document.GlobalRenderProperties.PickSizeScaled, out foundFigs,out transf, false);
 
                     // Only the second hit is read, so the list must hold at least two entries,
                     // with the dimension at index 0 and its label text at index 1. A pick that
-                    // yields fewer entries makes the indexing fail.
+                    // yields fewer entries ends in failed.
+                    if (foundFigs == null || foundFigs.Count < 2)
+                        goto failed;
                     vdMText foundFig=foundFigs[1] as vdMText;
                     Matrix foundTransf = transf[1];
                     if (foundFig != null)
                     {
-                        Document.UndoHistory.StoreUndoGroup(true, "EditTxT");
                         if (!foundDim.Layer.Lock)
                         {
+                            Document.UndoHistory.StoreUndoGroup(true, "EditTxT");
                             // The label is set to a single space before editing so the dimension
                             // stops drawing its own text while the inline editor sits over it. The
                             // refresh loop right after this makes the blank label show at once.
