@@ -336,9 +336,9 @@ namespace MiviTro.Professional.ActionUtilities
 			}
 			else if (DefPoints is vdLine lineEnt)
 			{
-				// A line passed directly always gets an Aligned dimension; the type argument is
-				// not applied here.
-				ret = CmdDim(VdConstDimType.dim_Aligned, lineEnt, Position, mDimRotation);
+				// A line passed directly gets the dimension type and rotation chosen by the type
+				// argument.
+				ret = CmdDim(mDimType, lineEnt, Position, mDimRotation);
 			}
 			if (ret)
 			{
