@@ -392,7 +392,10 @@ namespace MiviTro.Professional.ActionUtilities
                                 // Horizontal was asked for. The last layout entity is then tied to
                                 // the polyline and its segment index.
                                 flag = this.CmdDim(VdConstDimType.dim_Aligned, new object[] { obj2, objArray[1] }, Position, Rotation);
-                                entity = this.Document.ActionLayout.Entities.Last as vdDimension;
+                                if (flag)
+                                {
+                                    entity = this.Document.ActionLayout.Entities.Last as vdDimension;
+                                }
                                 if (entity != null)
                                 {
                                     if (figure is vdPolyline)
@@ -543,6 +546,7 @@ namespace MiviTro.Professional.ActionUtilities
                     this.Prompt(null);
                     if (code5 != StatusCode.Success)
                     {
+                        Document.UndoHistory.StoreUndoGroup(false, "CmdDim");
                         break;
                     }
                 }
