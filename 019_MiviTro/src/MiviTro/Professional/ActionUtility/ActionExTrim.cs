@@ -188,9 +188,9 @@ namespace MiviTro.Professional.ActionUtility
             rpPnt2.z = 0;
             wcsPnt = mat.Transform(rpPnt2);
             this.mSide = this.mTrimFigure.TestOffsetSide(wcsPnt);
-            // A sign change of the product means the pointer moved to the opposite side, so the
-            // preview must be rebuilt.
-            if (this.mSide * this.mPrevSide < 0)
+            // mPrevSide holds the negated previous side, so a positive product means the pointer
+            // moved to the opposite side and the preview must be rebuilt.
+            if (this.mSide * this.mPrevSide > 0)
             {
                 this.changed = true;
             }
