@@ -26,8 +26,11 @@ namespace MiviTro.Professional.ActionUtility
                 return true;
             }
             // This uses the current culture. Text that is not a whole number, or one outside the
-            // Int32 range, throws here.
-            mUserValue = int.Parse(value);
+            // Int32 range, is rejected here.
+            int parsedValue;
+            if (!int.TryParse(value, out parsedValue))
+                return false;
+            mUserValue = parsedValue;
             mIsParsed = true;
             FinishAction(this);
             return true;
