@@ -1,3 +1,4 @@
+using System.Globalization;
 using System.Windows.Forms;
 using MiviTro.Actions;
 using MiviTro.Geometry;
@@ -28,8 +29,11 @@ namespace MiviTro.Professional.ActionUtility
             }
 
             // The number format comes from the Activator, not from the current culture. Text that
-            // is not a valid number throws here, and mUserValue stays as it was.
-            mUserValue = double.Parse(value, Activator.GetNumberFormat());
+            // is not a valid number is rejected, and mUserValue stays as it was.
+            double parsed;
+            if (!double.TryParse(value, NumberStyles.Float | NumberStyles.AllowThousands, Activator.GetNumberFormat(), out parsed))
+                return false;
+            mUserValue = parsed;
             mIsParsed = true;
             FinishAction(this);
             return true;
