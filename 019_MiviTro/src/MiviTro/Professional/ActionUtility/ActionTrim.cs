@@ -99,12 +99,15 @@ namespace MiviTro.Professional.ActionUtility
                 return entities;
             pnt1 = Document.User2WorldMatrix.Transform(pnt1);
             vdCurve clnfig = tmpfig.Clone(Document) as vdCurve;
-            selset.RemoveItem(tmpfig);
+            bool wasEdge = selset.RemoveItem(tmpfig);
             // A polyline clone is added as an edge so it can also be trimmed by its own segments.
             if (clnfig is vdPolyline)
                 selset.AddItem(clnfig);
             bool t = clnfig.Trim(selset, pnt1, out NewFig, Document.EdgeExtendTrim);
-            selset.AddItem(tmpfig);
+            if (clnfig is vdPolyline)
+                selset.RemoveItem(clnfig);
+            if (wasEdge)
+                selset.AddItem(tmpfig);
 
             if (t)
                 entities.AddItem(clnfig);
