@@ -647,6 +647,7 @@ namespace MiviTro.Professional.ActionUtility
                     break;
                 }
             }
+            SetAcceptedStringValues(null, null);
             return err;
         }
         /// <summary>
