@@ -45,16 +45,20 @@ namespace MiviTro.Professional.Actions
             // and viewport-level actions on one layout get separate sets.
             string gripSetName = "VDGRIPSET_" + mLayout.Handle.ToStringValue() + (mViewPort != null  ? "VIEWPORT": "");
             gripset = mLayout.Document.Selections.FindName(gripSetName);
-            // Handlers are attached only when the set is created here. A set found by name is
-            // assumed to be wired already, which keeps the handlers from being attached twice.
+            // Handlers are detached and then attached, so a set found by name is wired once,
+            // whether or not an earlier action left it wired.
             if (gripset == null)
             {
                 gripset=mLayout.Document.Selections.Add(gripSetName);
-                gripset.OnAfterAddItem += new AfterAddItemEventHandler(mLayout.gripset_OnAfterAddItem);
-                gripset.OnUserChanged+=new UserChangedEventHandler(mLayout.gripset_OnUserChanged);
-                gripset.OnAddItem+=new AddItemEventHandler(gripset_OnAddItem);
-                gripset.OnRemoveItem+=new RemoveItemEventHandler(gripset_OnRemoveItem);
             }
+            gripset.OnAfterAddItem -= new AfterAddItemEventHandler(mLayout.gripset_OnAfterAddItem);
+            gripset.OnUserChanged -= new UserChangedEventHandler(mLayout.gripset_OnUserChanged);
+            gripset.OnAddItem -= new AddItemEventHandler(gripset_OnAddItem);
+            gripset.OnRemoveItem -= new RemoveItemEventHandler(gripset_OnRemoveItem);
+            gripset.OnAfterAddItem += new AfterAddItemEventHandler(mLayout.gripset_OnAfterAddItem);
+            gripset.OnUserChanged+=new UserChangedEventHandler(mLayout.gripset_OnUserChanged);
+            gripset.OnAddItem+=new AddItemEventHandler(gripset_OnAddItem);
+            gripset.OnRemoveItem+=new RemoveItemEventHandler(gripset_OnRemoveItem);
             return gripset;
         }
 
