@@ -77,7 +77,9 @@ namespace MiviTro.Professional.CommandActions {
 
     public override object Value {
       get {
-        double res = (double)base.Value;
+        object bv = base.Value;
+        if (!(bv is double)) return bv;
+        double res = (double)bv;
         // The returned value is mirrored as 2π minus the base value. For example, π/2 becomes
         // 3π/2.
         res = 2.0 * Math.PI - res;
