@@ -196,7 +196,7 @@ namespace MiviTro.Professional.CommandActions
             
             vdObjects.vdDocument doc = mLayout.Document;
             dim.SetUnRegisterDocument(doc);
-            // The undo history is disabled here and not re-enabled in this method.
+            // The undo history is disabled while the dimension is set up, then re-enabled.
             doc.UndoHistory.PushEnable(false);
             dim.InitializeProperties();
             dim.setDocumentDefaults();
@@ -205,6 +205,7 @@ namespace MiviTro.Professional.CommandActions
             dim.DefPoint2 = p2;
             dim.LinePosition = pos;
             dim.Rotation = mDimRotation;
+            doc.UndoHistory.PopEnable();
             this.mEntities.AddItem(dim);
         }
 
