@@ -170,7 +170,7 @@ namespace MiviTro.Professional.CommandActions
             {
                 foreach (char chr in text)
                 {
-                    if (chr == '\n') continue;
+                    if (chr == '\n' || chr == '\r') continue;
                     EvaluateKeyChar(chr);
                 }
             }
