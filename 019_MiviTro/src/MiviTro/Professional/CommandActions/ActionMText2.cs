@@ -846,7 +846,7 @@ public class ActionMText2 : BaseAction
 							{
 								int length=GetRealTextPositionFromParameters();
 								int splitpos=this.EditMText.FindRealPosition(this.mLinePosition+1,length);
-								if(mInsert)
+								if(mInsert && splitpos < this.EditMText.TextString.Length)
 									EditMText.TextString=this.EditMText.TextString.Remove(splitpos,1);
                                 // Braces and backslash are control characters in the text string,
                                 // so they are stored with a leading backslash to stay literal.
