@@ -54,8 +54,8 @@ namespace MiviTro.Professional.CommandActions
 							if (ptNotLast.Bulge < 0)
 							{
 								// For an arc segment the snap angle is the tangent, 90 degrees
-								// from the radius, measured at the point the bulge sign picks.
-								Render.SnapAngle = Globals.FixAngle(ptcenter.GetAngle(ptNotLast) + 1.5707963267948);
+								// from the radius, measured at the end point in the direction of travel.
+								Render.SnapAngle = Globals.FixAngle(ptcenter.GetAngle(ptLast) - 1.5707963267948);
 							}
 							else
 							{
