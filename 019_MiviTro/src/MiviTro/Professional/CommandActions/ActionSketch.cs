@@ -130,7 +130,7 @@ namespace MiviTro.Professional.CommandActions
         public override void MouseDown(MouseEventArgs e)
         {
             base.MouseDown(e);
-            if (e.Button == MouseButtons.Left)
+            if (e.Button == MouseButtons.Left && !IsTouchScreen)
             {
                 Click();
             }
