@@ -123,6 +123,7 @@ namespace MiviTro.Professional.Converter
         public void Cancel()
         {
             mIsCancel = true;
+            Resume();
         }
 
         /// <summary>
@@ -221,6 +222,7 @@ namespace MiviTro.Professional.Converter
                 OnProgress(this, FilterMessage(jobDescription), (int)percent);
             this.checkthrowcancel();
             waitHandle.WaitOne();
+            this.checkthrowcancel();
         }
         void document_GenericError(object sender, string Membername, string errormessage)
         {
@@ -532,6 +534,7 @@ namespace MiviTro.Professional.Converter
             }
             finally
             {
+                mIsCancel = false;
                 uninit();
             }
             return mExitCode;
