@@ -68,6 +68,12 @@ namespace MiviTro.Professional.DragDrop
 		public void OnDragDrop(DragEventArgs e)
 		{
             UpdateDataObject(e);
+            if (AMove != null)
+            {
+                AMove.Hide();
+                AMove.FinishAction(AMove);
+                AMove = null;
+            }
             if (mLayout == null || control == null)
             {
                 return;
