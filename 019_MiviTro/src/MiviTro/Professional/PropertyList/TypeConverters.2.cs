@@ -38,18 +38,16 @@ namespace MiviTro.Professional.PropertyList
             // A null result means the pick was cancelled, and the old value is kept unchanged.
             if (_resultPoint == null)
                 return value;
-            // The origin goes into user coordinates because getUserRefPoint takes its reference
-            // point in that space for the rubber line.
-            _resultPoint=doc.World2UserMatrix.Transform(_resultPoint);
+            // The origin comes back in user coordinates, the space getUserRefPoint takes its
+            // reference point in for the rubber line.
             doc.Prompt("Target position:");
 			MiviTro.Geometry.gPoint _resultPoint1=doc.ActionUtility.getUserRefPoint(_resultPoint) as MiviTro.Geometry.gPoint;
 			doc.Prompt(null);
             if (_resultPoint1 == null)
                 return value;
-            // Only the target is converted back to world; the origin stays in user coordinates, so
-            // the vector mixes both spaces unless the two matrices are identity.
+            // Both the origin and the target are converted back to world coordinates.
             _resultPoint1 = doc.User2WorldMatrix.Transform(_resultPoint1);
-			return new MiviTro.Geometry.Vector(_resultPoint,_resultPoint1);
+			return new MiviTro.Geometry.Vector(doc.User2WorldMatrix.Transform(_resultPoint),_resultPoint1);
 		}
 		#endregion	
 	}
