@@ -157,7 +157,7 @@ namespace MiviTro.Professional.Serialize
 					{
 						// Coordinates are taken from the last three tokens, so any number of words
 						// before them is tolerated; a line with fewer than three tokens throws.
-						points = line.Split(' ');
+						points = line.Split(new char[] { ' ', '\t' }, StringSplitOptions.RemoveEmptyEntries);
 						if (i == 1)
 						{
 							pt1.x = Double.Parse(points[points.Length - 3], Activator.GetNumberFormat());
