@@ -267,9 +267,12 @@ namespace MiviTro.Professional.Table
 			vdTable item = this.Find(TableName);
 			if (item != null)
 				return item;
-			// A null or blank name makes a table named "Default"; the Find above used the raw
-			// name, so repeated blank names try to add a second "Default" table.
+			// A null or blank name makes a table named "Default", so the lookup is repeated
+			// with the name the new table actually got.
 			item = new vdTable(TableName);
+			vdTable existing = this.Find(item.TableName);
+			if (existing != null)
+				return existing;
 
 			if (!InternalAddItem(item))
 				return null;
@@ -365,11 +368,12 @@ namespace MiviTro.Professional.Table
 		}
 
 		/// <summary>
-		/// The owner is cleared first so that Dispose goes on to RemoveAll instead of returning
-		/// early.
+		/// Owned tables are removed while they still belong to this collection, then the owner is
+		/// cleared so that Dispose goes on to RemoveAll instead of returning early.
 		/// </summary>
 		internal void Disconect()
 		{
+			RemoveAll();
 			InternalSetOwner(null);
 			Dispose();
 		}
