@@ -756,7 +756,7 @@ namespace MiviTro.Professional.Utilities
                 {
                     startP.Add(last);
                     lengthP.Add(lastLenght);
-                    lcount = lcount + 2 + 1;
+                    lcount = lcount + l1;
                     last = lcount;
                     lastLenght = 0;
                 }
