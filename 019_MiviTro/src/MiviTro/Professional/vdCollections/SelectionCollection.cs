@@ -620,10 +620,10 @@ namespace MiviTro.Professional.vdCollections
 		public virtual bool RemoveItem(String item)
 		{
 			// The presence check ignores case. The removal itself is then done by
-			// vdArray.RemoveItem with the given string.
+			// vdArray.RemoveItem with the stored string that matched.
 			if (this.Contains(item, true))
 			{
-				mList.RemoveItem(item);
+				mList.RemoveItem(this.GetValue(item, true, item));
 				return true;
 			}
 			return false;
@@ -759,7 +759,7 @@ namespace MiviTro.Professional.vdCollections
 		{
 			mcollection.Clear();
 		}
-		public override string this[Int32 index] { get { return mcollection.GetByIndex(index) as string; } set { mcollection.SetByIndex(index, value); } }
+		public override string this[Int32 index] { get { return mcollection.GetByIndex(index) as string; } set { mcollection.RemoveAt(index); AddItem(value); } }
 		public override string[] ToStringArray()
 		{
 			string[] strArr = new string[this.Count];
