@@ -553,9 +553,8 @@ namespace MiviTro.Professional.vdCollections
             {
                 throw new System.ArgumentOutOfRangeException("vdArray:((index < 0) || (index > this._size))");
             }
-            // Only the id is checked here. DictAdd still throws if another block already uses the
-            // same name.
-            if (FindItem(Object)) return;
+            // Both the id and the name are checked here, so DictAdd does not meet a duplicate key.
+            if (FindItem(Object) || FindName(Object.Name) != null) return;
             this.DictAdd(Object);
 			this.mList.InsertAt(Index ,Object);
             if (Owner != null) Object.InternalSetOwner(this);
