@@ -207,9 +207,10 @@ namespace MiviTro.Professional.vdCollections
             document.OnProgress -= new ProgressEventHandler(document_OnProgress);
             document.OnProgressStart -= new ProgressStartEventHandler(document_OnProgressStart);
             document.OnProgressStop -= new ProgressStopEventHandler(document_OnProgressStop);
-            // The child's own undo and modify-event suspension is not popped here; only its layer
-            // lock and the parent's three stacks are restored.
+            // The child's three stacks and the parent's three stacks are restored.
             document.LockLayerMethodStack.Pop();
+            document.UndoHistory.PopEnable();
+            document.FreezeModifyEvents.Pop();
             Document.UndoHistory.PopEnable();
             Document.FreezeModifyEvents.Pop();
             Document.LockLayerMethodStack.Pop();
@@ -311,9 +312,10 @@ namespace MiviTro.Professional.vdCollections
         {
             foreach (vdDocument item in this)
             {
-                // Every nested reference is gathered into one flat collection; the checkExist flag
+                // Every nested reference is gathered into one flat collection; the existence check
                 // keeps a document reached by two paths from being added twice.
-                docs.AddItem(item);
+                if (!docs.FindItem(item))
+                    docs.mList.AddItem(item);
                 item.ExternalReferences.GetAllXrefs(docs);
             }
         }
