@@ -711,9 +711,9 @@ namespace MiviTro.Professional.vdCollections
             if (Owner != null)
                 Object.InternalSetOwner(this);
             Object.SetDocument(Document,!IsDocumentRegister);
-            // The cache is grown even if it is empty, unlike AddItem, so an empty cache can end up
-            // holding only this item's box.
-            if (Document != null && !Document.FreezeModifyEvents.Peek() && Object.IsVisible())
+            // The cache is grown only if it is already valid, as in AddItem. An empty cache is
+            // left to a full recompute.
+            if (Document != null && !Document.FreezeModifyEvents.Peek() && !mBounds.IsEmpty && Object.IsVisible())
                 mBounds.AddBox(Object.BoundingBox);
 		}
         bool IvdCollectionMove.Move(int from, int to)
