@@ -196,7 +196,7 @@ namespace MiviTro.Professional.vdCollections
             Int32 tot = 0;
             foreach (IVDHandle j in this)
             {
-                vdPrimary prim = (j as vdPrimary);
+                IvdDeleted prim = (j as IvdDeleted);
                 if (prim == null || prim.Deleted == false)
                     tot++;
             }
