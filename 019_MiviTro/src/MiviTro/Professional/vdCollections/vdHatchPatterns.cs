@@ -829,9 +829,11 @@ namespace MiviTro.Professional.vdCollections
             RecordPat record = new RecordPat();
             Record.StatusRead status = Record.StatusRead.Empty;
             Document.MeterProgress.start("Importing Patterns", totalLength);
+            bool pendingName = false;
             do
             {
-                status = record.ReadRecord(streamReader);
+                status = pendingName ? Record.StatusRead.NameInfo : record.ReadRecord(streamReader);
+                pendingName = false;
                 // Progress is the fraction of the stream consumed. For example, position 5000 of a
                 // 20000-byte stream reports 0.25.
                 Document.MeterProgress.SetProgressBarPercent(((double)stream.Position) / totalLength);
@@ -847,8 +849,7 @@ namespace MiviTro.Professional.vdCollections
                     status = Record.StatusRead.Data;
                     do
                     {
-                        // Remembers where the record about to be read starts, so a following name
-                        // record can be re-read by the outer loop.
+                        // Stream position before the next record is read.
                         pos = stream.Position;
                         status = record.ReadRecord(streamReader);
                         Document.MeterProgress.SetProgressBarPercent(((double)stream.Position) / totalLength);
@@ -878,10 +879,10 @@ namespace MiviTro.Professional.vdCollections
                         }
                     }
                     while (status == Record.StatusRead.Data || status == Record.StatusRead.Comment);
-                    // The name record of the next pattern has already been consumed, so the stream
-                    // is moved back to its start for the outer loop to read it.
+                    // The name record of the next pattern has already been consumed, so the outer
+                    // loop takes it as its next record instead of reading another one.
                     if (status == Record.StatusRead.NameInfo)
-                        stream.Seek(pos, SeekOrigin.Begin);
+                        pendingName = true;
                     // The candidate is built unregistered, with document defaults. It either
                     // becomes a new table entry or only serves as the source for redefining an
                     // existing one.
@@ -895,8 +896,10 @@ namespace MiviTro.Professional.vdCollections
                     // only takes the new properties, so hatches that reference it pick up the new
                     // definition.
                     if (hatch != null && redefineIfExist) hatch.MatchProperties(hatchPattern, Document);
-                    else
+                    else if (hatch == null)
                         AddItem(hatchPattern);
+                    else if (hatch.Deleted)
+                        hatch.Deleted = false;
                 }
             }
             while (status != Record.StatusRead.EOF);
