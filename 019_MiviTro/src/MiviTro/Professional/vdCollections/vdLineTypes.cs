@@ -1501,13 +1501,15 @@ namespace MiviTro.Professional.vdCollections
 
                         }
                         // With redefineIfExist set, an existing pattern of the same name takes the
-                        // loaded properties. Without it, AddItem finds the same name and only
-                        // undeletes the existing pattern, so the loaded definition is dropped.
+                        // loaded properties. Without it, the existing pattern is only undeleted,
+                        // so the loaded definition is dropped.
                         vdLineType BlikeObj = this.FindName(item.Name);
                         if (BlikeObj != null && redefineIfExist)
                             BlikeObj.MatchProperties(item, Document);
-                        else
+                        else if (BlikeObj == null)
                             this.AddItem(item);
+                        else if (BlikeObj.Deleted)
+                            BlikeObj.Deleted = false;
                     }
                 }
             } while (stat != MiviTro.Professional.vdCollections.Record.StatusRead.EOF);
