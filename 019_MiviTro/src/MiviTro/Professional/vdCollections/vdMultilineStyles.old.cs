@@ -508,9 +508,10 @@ namespace MiviTro.Professional.vdCollections
             // check, so a bad index throws even for an item already present.
             if (!mList.IsValidInsertIndex(index))
                 throw new System.ArgumentOutOfRangeException("vdArray:((index < 0) || (index > this._size))");
-            // Unlike AddItem, this path does not reject a duplicate name, and it sets the owner
+            // Like AddItem, this path rejects a duplicate name, but it sets the owner
             // only while the collection itself has one.
             if (this.FindItem(Object)) return;
+            if (this.FindName(Object.Name) != null) return;
             if (Document != null && this.IsDocumentRegister)
                 if (!Document.RaiseOnAddItem(item)) return;
             DictAdd(Object);
