@@ -393,12 +393,12 @@ namespace MiviTro.Professional.vdCollections
                 return AddItem(value, checkExisting, checking);
 			else 
 			{
-				// Sets the instance flag for this call only and clears it afterwards. The clear
-				// sets false rather than the earlier value, and an exception in AddItem leaves the
-				// flag set.
+				// Sets the instance flag for this call only and restores the earlier value
+				// afterwards. An exception in AddItem leaves the flag set.
+				bool oldIgnoreGroups = mIgnoreGroups;
 				this.IgnoreGroups = true;
                 bool res= AddItem(value, checkExisting, checking);
-                this.IgnoreGroups = false;
+                this.IgnoreGroups = oldIgnoreGroups;
                 return res;
             }
         }
@@ -843,17 +843,19 @@ namespace MiviTro.Professional.vdCollections
 
 
             // Without a caller buffer, the Wire2d mode draws straight through GDI+. Other modes
-            // get a temporary bitmap that is given to the render and released by Destroy.
+            // get a temporary bitmap that is given to the render and released after Destroy.
+            System.Drawing.Bitmap tempBitmap = null;
+            System.Drawing.Graphics tempGraphics = null;
             if (MemoryGraphicsBitmap == null)
             {
 				if (render.IsWire2d)
 					render.RenderMode = vdRender.Mode.Wire2dGdiPlus;
 				else 
 				{
-					render.MemoryBitmap = new System.Drawing.Bitmap(render.Width, render.Height,BitmapWrapper.DefaultPixelFormat);
+					render.MemoryBitmap = tempBitmap = new System.Drawing.Bitmap(render.Width, render.Height,BitmapWrapper.DefaultPixelFormat);
 					if (gr!=null)
 						render.MemoryBitmap.SetResolution(gr.DpiX,gr.DpiY);
-					render.graphics = System.Drawing.Graphics.FromImage(render.MemoryBitmap);
+					render.graphics = tempGraphics = System.Drawing.Graphics.FromImage(render.MemoryBitmap);
 				}
             }
             
@@ -889,6 +891,8 @@ namespace MiviTro.Professional.vdCollections
             render.graphics = null;
             render.MemoryBitmap=null;
 			render.Destroy(false);
+            if (tempGraphics != null) tempGraphics.Dispose();
+            if (tempBitmap != null) tempBitmap.Dispose();
             Document.UndoHistory.PopEnable();
         }
 
