@@ -644,18 +644,24 @@ namespace MiviTro.Professional.vdCollections
         public vdXProperties GetSortedXproperties()
         {
             vdXProperties prps = new vdXProperties();
-            // Output order follows the dictionary's enumeration, not a sort applied here, and
+            // Output order follows the names sorted here, and
             // properties sharing a name stay together.
-            foreach (System.Collections.Generic.KeyValuePair< string ,object> val in mdictionary)
+            System.Collections.Generic.List<string> keys = new System.Collections.Generic.List<string>(mdictionary.Keys);
+            keys.Sort(StringComparer.InvariantCultureIgnoreCase);
+            foreach (string key in keys)
             {
-                object value = val.Value;
+                object value = mdictionary[key];
                 if (value is vdXProperty)
-                    prps.AddItem(value as vdXProperty);
+                {
+                    prps.DictAdd(value as vdXProperty, true, ((vdXProperty)value).Name);
+                    prps.mList.AddItem(value as vdXProperty);
+                }
                 else
                 {
-                    foreach (vdXProperty prop in (vdArray<vdXProperty>)val.Value)
+                    foreach (vdXProperty prop in (vdArray<vdXProperty>)value)
                     {
-                        prps.AddItem(prop);
+                        prps.DictAdd(prop, true, prop.Name);
+                        prps.mList.AddItem(prop);
                     }
                 }
             }
