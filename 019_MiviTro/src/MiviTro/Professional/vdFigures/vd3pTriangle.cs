@@ -1115,27 +1115,28 @@ namespace MiviTro.Professional.vdFigures
 						bool in1=Globals.PointInTriangle3D(interpt, origintriangle.P1, origintriangle.P2, origintriangle.P3, Globals.DefaultPointEquality, origintriangle.V, origintriangle.Ecs);
 
 						// This branch means P3 lies on the plane. The in-triangle test uses the
-						// untransformed tri3.P3, while the stored segment uses that same point.
+						// untransformed tri3.P3, while the stored segment uses tri4.P3 in the
+						// plane system.
 						bool in2=Globals.PointInTriangle3D(tri3.P3, origintriangle.P1, origintriangle.P2, origintriangle.P3, Globals.DefaultPointEquality, origintriangle.V, origintriangle.Ecs);
 
 						if(in1 && in2)
 						{
-							pointSegments.AddUnique(new linesegment(pt1te, tri3.P3), tol);
+							pointSegments.AddUnique(new linesegment(pt1te, tri4.P3), tol);
 						}
 						else
 						{
 							if(in1)
 							{
 								interpt2=new gPoint();
-								if(Globals.IntersOnBoth2D(pt1te, tri3.P3, tri2.P1, tri2.P2, interpt2))
+								if(Globals.IntersOnBoth2D(pt1te, tri4.P3, tri2.P1, tri2.P2, interpt2))
 								{
 									bFound=true;
 								}
-								else if(Globals.IntersOnBoth2D(pt1te, tri3.P3, tri2.P2, tri2.P3, interpt2))
+								else if(Globals.IntersOnBoth2D(pt1te, tri4.P3, tri2.P2, tri2.P3, interpt2))
 								{
 									bFound=true;
 								}
-								else if(Globals.IntersOnBoth2D(pt1te, tri3.P3, tri2.P3, tri2.P1, interpt2))
+								else if(Globals.IntersOnBoth2D(pt1te, tri4.P3, tri2.P3, tri2.P1, interpt2))
 								{
 									bFound=true;
 								}
@@ -1147,21 +1148,21 @@ namespace MiviTro.Professional.vdFigures
 							if(in2)
 							{
 								interpt2=new gPoint();
-								if(Globals.IntersOnBoth2D(pt1te, tri3.P3, tri2.P1, tri2.P2, interpt2))
+								if(Globals.IntersOnBoth2D(pt1te, tri4.P3, tri2.P1, tri2.P2, interpt2))
 								{
 									bFound=true;
 								}
-								else if(Globals.IntersOnBoth2D(pt1te, tri3.P3, tri2.P2, tri2.P3, interpt2))
+								else if(Globals.IntersOnBoth2D(pt1te, tri4.P3, tri2.P2, tri2.P3, interpt2))
 								{
 									bFound=true;
 								}
-								else if(Globals.IntersOnBoth2D(pt1te, tri3.P3, tri2.P3, tri2.P1, interpt2))
+								else if(Globals.IntersOnBoth2D(pt1te, tri4.P3, tri2.P3, tri2.P1, interpt2))
 								{
 									bFound=true;
 								}
 								if(bFound)
 								{
-									pointSegments.AddUnique(new linesegment(tri3.P3, interpt2), tol);
+									pointSegments.AddUnique(new linesegment(tri4.P3, interpt2), tol);
 								}
 							}
 						}
