@@ -212,6 +212,7 @@ namespace MiviTro.Professional.vdFigures
 			if (arc == null)
 				return false;
 			if(this.Center.AreEqual(arc.Center,Globals.DefaultPointEquality) && 
+				Globals.AreEqualLength(this.Radius, arc.Radius) &&
 				Globals.AreEqualAngle(this.StartAngle , arc.StartAngle)==true  &&
 				Globals.AreEqualAngle(this.EndAngle,arc.EndAngle)==true )
 				return true;
