@@ -1146,24 +1146,24 @@ namespace MiviTro.Professional.vdFigures
          /// <summary>
          /// Maps the loop index to a string index. Left and Center walk clockwise, so they take the
          /// string from its end unless IsClockWise flips it; Right does the opposite. Indexes
-         /// TextString, not the display string, so the two lengths can differ when %%u or %%o codes
-         /// are present.
+         /// the display string, so %%u and %%o codes are not returned as letters.
          /// </summary>
          private char getChar(int i)
         {
+             string s = GetDisplayString();
              if (!IsClockWise)
              {
                  if(this.Orientation == OrientationEnum.Center || this.Orientation == OrientationEnum.Left)
-                    return TextString[TextString.Length- 1 - i];
+                    return s[s.Length- 1 - i];
                  else
-                     return TextString[i];
+                     return s[i];
              }
              else
              {
                  if (this.Orientation == OrientationEnum.Center || this.Orientation == OrientationEnum.Left)
-                     return TextString[i];
+                     return s[i];
                  else
-                     return TextString[TextString.Length - 1 - i];
+                     return s[s.Length - 1 - i];
              }
         }
          /// <summary>
@@ -1175,7 +1175,7 @@ namespace MiviTro.Professional.vdFigures
          {
              if(i<0)
                  return 0;
-             if(i>TextString.Length-1)
+             if(i>GetDisplayString().Length-1)
                  return 0;
              string str = getChar(i).ToString().Trim();
              double charwidth = Style.GrTextStyle.GetBaseTextBox(str, new grTextStyleExtra()).Width * (Height / Style.GrTextStyle.Ascent) *this.WidthFactor;
@@ -1260,7 +1260,7 @@ namespace MiviTro.Professional.vdFigures
                  case OrientationEnum.Center:
                      {
                          charOffsetAngle = GetHalfCharLength(0);
-                         charOffsetLeft = GetHalfCharLength(TextString.Length-1);
+                         charOffsetLeft = GetHalfCharLength(txtString.Length-1);
                          rOffsetAngle = mRightOffset / Radius;
                          lOffsetAngle = mLeftOffset / Radius;
                          startAngle = StartAngle + rOffsetAngle;
@@ -1283,7 +1283,7 @@ namespace MiviTro.Professional.vdFigures
                  default:
                      {
                          charOffsetAngle = GetHalfCharLength(0);
-                         charOffsetLeft = GetHalfCharLength(TextString.Length-1);
+                         charOffsetLeft = GetHalfCharLength(txtString.Length-1);
                          // In FitToArc the first and last letters are also inset by half their own
                          // width, so their outer edges stay within the offsets.
                          rOffsetAngle = (mRightOffset + charOffsetAngle) / Radius;
