@@ -292,9 +292,9 @@
             {
                 outgPoints.Add(getStartPoint());
             }
-            // Uses a strict less-than, so with zero offset the end point is not produced: length 9
-            // with step 3 gives 0, 3, 6 only.
-            for (double i = firstoffset; i < dbLen; i += dbLength)
+            // With zero offset the tolerance test lets the last step land on the end point: length 9
+            // with step 3 gives 0, 3, 6, 9.
+            for (double i = firstoffset; i < dbLen || (zerofirstoffset && Globals.AreEqualLength(i, dbLen)); i += dbLength)
             {
                 outgPoints.Add(getPointAtDist(i));
             }
