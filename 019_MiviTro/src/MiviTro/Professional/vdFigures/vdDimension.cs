@@ -2724,16 +2724,16 @@ namespace MiviTro.Professional.vdFigures
 						}
 					}
 					
-					// The diameter or radial symbol comes from the assigned style and is placed
-					// before the value and tolerance. This is the only place in the method where
-					// Style is dereferenced directly.
+					// The diameter or radial symbol comes from the assigned style, or from the
+					// dimension's own style when none is assigned, and is placed before the value
+					// and tolerance.
 					if (this.dimType == VdConstDimType.dim_Diameter)
 					{
-						str1 = Style.DiameterSymbol+str1;
+						str1 = (Style != null ? Style : mCustomStyle).DiameterSymbol+str1;
 					}
 					else if (this.dimType == VdConstDimType.dim_Radial)
 					{
-						str1 = Style.RadialSymbol+str1;
+						str1 = (Style != null ? Style : mCustomStyle).RadialSymbol+str1;
 					}
 				}
 				// Prefix and suffix wrap the whole value, symbol and tolerance.
@@ -3690,6 +3690,7 @@ namespace MiviTro.Professional.vdFigures
 						{
 							arrow1 = Document.Blocks.VDDIM_DEFAULT;
 						}
+						if (arrow2 == null) arrow2 = arrow1;
 						if (!this.LineIsInvisible && arrow1 != null)
 						{
 							//arrow 1
