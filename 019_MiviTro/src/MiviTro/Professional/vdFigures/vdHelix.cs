@@ -437,15 +437,15 @@ namespace MiviTro.Professional.vdFigures
             mGipPoints = new gPoints();
             if (RaiseOnGetGripPoints(mGipPoints))
                 return mGipPoints;
-            // Grip order is 0 for the base center, 1 for the start point and 2 for the end point.
-            // Only the first grip is moved through the ECS matrix, because getStartPoint and
-            // getEndPoint already return world coordinates. MoveGripPointsAt depends on this
-            // order.
+            // Grip order is 0 for the base center, 1 for the end point at the top and 2 for the
+            // start point at the base. Only the first grip is moved through the ECS matrix,
+            // because getStartPoint and getEndPoint already return world coordinates.
+            // MoveGripPointsAt depends on this order.
             gPoint _p = new gPoint();
             mGipPoints.Add(_p);
             ECSMatrix.Transform(mGipPoints);
-            mGipPoints.Add(getStartPoint());
             mGipPoints.Add(getEndPoint());
+            mGipPoints.Add(getStartPoint());
             return mGipPoints;
         }
         /// <summary>
@@ -484,7 +484,7 @@ namespace MiviTro.Professional.vdFigures
                         case 1:
                             {
                                 // This branch handles grip 1. The moved grip and the base center
-                                // are taken back to object space, and the base point is lowered by
+                                // are taken back to object space, and the base point is raised by
                                 // Height. TopRadius becomes the 3D distance between those two
                                 // points.
                                 gPoint _p = new gPoint(_gp[_i]);
@@ -493,7 +493,7 @@ namespace MiviTro.Professional.vdFigures
                                 Matrix _mat = ECSMatrix.GetInvertion();
                                 _p = _mat.Transform(_p);
                                 gPoint _basePoint = _mat.Transform(BaseCenter);
-                                _basePoint += new gPoint(0, 0, -Height);
+                                _basePoint += new gPoint(0, 0, Height);
                                 TopRadius = gPoint.Distance3D(_p, _basePoint);
                                 break;
                             }
@@ -853,7 +853,7 @@ namespace MiviTro.Professional.vdFigures
             {
                 case VdConstHelixConstrain.Turns:
                     // Turns was set. With Height 10 and Turns 4, keeping Turns gives TurnHeight
-                    // 2.5. Keeping Height with TurnHeight 2.5 gives Turns 4. Keeping TurnHeight
+                    // 2.5. Keeping Height 10 with Turns 4 gives TurnHeight 2.5. Keeping TurnHeight
                     // 2.5 gives Height 10.
                     switch (mConstrain)
                     {
@@ -863,9 +863,9 @@ namespace MiviTro.Professional.vdFigures
                             mTurnHeight = mHeight / mTurns;
                             break;
                         case VdConstHelixConstrain.Height:
-                            // This branch overwrites the Turns value that was just assigned, so a
-                            // Turns edit is undone whenever Height is the constrained value.
-                            mTurns = mHeight / mTurnHeight;
+                            // This branch keeps Height and the new Turns, so TurnHeight is
+                            // derived from them.
+                            mTurnHeight = mHeight / mTurns;
                             break;
                         case VdConstHelixConstrain.TurnHeight:
                             mHeight = mTurnHeight * mTurns;
