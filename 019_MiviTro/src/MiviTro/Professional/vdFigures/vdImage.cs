@@ -847,6 +847,7 @@ namespace MiviTro.Professional.vdFigures
                     Document.UndoHistory.PushEnable(false);
                     ent.AddItem(insert);
                     Document.UndoHistory.PopEnable();
+                    Document.UndoHistory.StoreUndoGroup(false);
                     return ent;
                 }
                 else
