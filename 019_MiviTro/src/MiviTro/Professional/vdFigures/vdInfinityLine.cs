@@ -202,8 +202,7 @@ namespace MiviTro.Professional.vdFigures
                 if (!RaiseOnBeforeModify("Direction", value))
                     return;
                 AddHistory("Direction", value);
-                // Copied in place, as with BasePoint, so the owned vector instance stays the same
-                // one that Transformby changes directly.
+                // Copied in place, as with BasePoint, so the owned vector instance stays the same.
                 Direction.CopyFrom(value);
                 RaiseOnAfterModify("Direction");
             }
@@ -654,10 +653,11 @@ namespace MiviTro.Professional.vdFigures
                 return;
 
             this.BasePoint = mat.Transform(BasePoint);
-            // The owned direction vector is changed in place; assigning it back is then seen as
-            // equal and raises no modify events.
-            mat.TransformVector(mDirection);
-            this.Direction = mDirection;
+            // A copy of the direction is transformed and assigned, so the setter sees the change
+            // and raises the modify events.
+            MiviTro.Geometry.Vector dir = new MiviTro.Geometry.Vector(Direction);
+            mat.TransformVector(dir);
+            this.Direction = dir;
             base.Transformby(mat);
         }
 
