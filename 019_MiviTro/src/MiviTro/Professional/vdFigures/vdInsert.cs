@@ -1184,10 +1184,11 @@ namespace MiviTro.Professional.vdFigures
         {
             if (this.Columns == 1 && this.Rows == 1)
             {
-                // For a single insert, even indexes draw as normal solid grips, and index 1 is the
-                // rotation grip, drawn in the rotation color. With the extra grip only indexes 0
-                // and 1 exist, so no higher index reaches this test.
-                if (index % 2 == 0)
+                // For a single insert, index 0 draws as a normal solid grip, and index 1 is the
+                // rotation grip, drawn in the rotation color, when the extra insert grips are on
+                // and the grip mode starts with the standard grips. Other indexes use the base
+                // grip drawing.
+                if (index == 0)
                 {
                     Point p = render.View2PixelMatrix.Transform2GDIPoint(GripBox.MidPoint);
                     if (!render.Contains(p)) return;
@@ -1195,14 +1196,13 @@ namespace MiviTro.Professional.vdFigures
                     render.DrawSolidBoundBox(this, GripBox);
                     render.PopMatrix();
                 }
-                else if (index % 2 == 1)
+                else if (index == 1 && Document != null && (Document.ExtraGrips & vdDocument.ExtraGripsEnum.ExtraInsertGrips) == vdDocument.ExtraGripsEnum.ExtraInsertGrips &&
+                    (Document.GripBlock == vdDocument.VdConstGripBlock.GripSTANDARD || Document.GripBlock == vdDocument.VdConstGripBlock.GripAttrib))
                 {
 
-                    if (Document == null) return;
                     Point p1 = render.View2PixelMatrix.Transform2GDIPoint(GripBox.MidPoint);
                     if (!render.Contains(p1)) return;
 
-                    if ((Document.ExtraGrips & vdDocument.ExtraGripsEnum.ExtraInsertGrips) != vdDocument.ExtraGripsEnum.ExtraInsertGrips) return;
                     render.PushToViewMatrix();
                     render.PushPenstyle(Document.GlobalRenderProperties.GripRotationColor, true);
                     render.DrawSolidBoundBox(this, GripBox);
