@@ -605,7 +605,7 @@ namespace MiviTro.Professional.vdFigures
                 if (cloned.LineWeight == VdConstLineWeight.LW_BYBLOCK)
                     cloned.LineWeight = LineWeight;
 
-                if (cloned.LineType == Document.LineTypes.ByBlock)
+                if (Document != null && cloned.LineType == Document.LineTypes.ByBlock)
                     cloned.LineType = LineType;
 
                 // The parts are built in ECS and have to be moved into world space.
