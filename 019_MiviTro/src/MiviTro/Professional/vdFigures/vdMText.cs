@@ -1313,7 +1313,7 @@ namespace MiviTro.Professional.vdFigures
             /// Wraps one parsed line so that no row is wider than mBoxWidth, and returns one or
             /// more rows. A BoxWidth of 0, or within 0.01 of 0, means "no wrapping". Text that
             /// overshoots by less than 0.01 is not split either. Figures moved to the next row lose
-            /// their owner and are wrapped again by a recursive call with grammhcount 0.
+            /// their owner and are wrapped again by a recursive call with the next row's index.
             /// </summary>
             private vdArray<vdArray<vdFigure>> FixWidths(vdArray<vdFigure> grammh, int grammhcount, bool isCharAWord)
             {
@@ -1563,7 +1563,7 @@ namespace MiviTro.Professional.vdFigures
                         tabs.InsertAt(grammhcount, tabs[grammhcount]);
                         Lineparagraphs.InsertAt(grammhcount, Lineparagraphs[grammhcount]);
                         StartLines.InsertAt(grammhcount, StartLines[grammhcount]);
-                        allgramm.AddRange(this.FixWidths(remdGrm, 0, isCharAWord));
+                        allgramm.AddRange(this.FixWidths(remdGrm, grammhcount + 1, isCharAWord));
                     }
                     return allgramm;
                 }
@@ -2168,7 +2168,7 @@ namespace MiviTro.Professional.vdFigures
                                         break;
                                     case 'T':
                                         i++;
-                                        while (Allstr[i] != ';')
+                                        while ((i < Allstr.Length) && (Allstr[i] != ';'))
                                         {
                                             char r = Allstr[i];
                                             if (r == '.' || char.IsDigit(r))
@@ -3438,10 +3438,10 @@ namespace MiviTro.Professional.vdFigures
                 vdArray<vdArray<vdFigure>> newLines = new vdArray<vdArray<vdFigure>>();
                 foreach (vdArray<vdFigure> Lines in this.mLines)
                 {
-                    // The index i is the line's position in the old list. FixWidths inserts extra
-                    // per-line entries at that index when it splits a line, and later lines keep
-                    // their old index, so split lines and the per-line lists can drift apart.
-                    vdArray<vdArray<vdFigure>> tmpline = FixWidths(Lines, i, isCharAWord);
+                    // The index passed is the line's position in the new list. FixWidths inserts
+                    // extra per-line entries at that index when it splits a line, so later lines
+                    // find their entries after the inserted ones.
+                    vdArray<vdArray<vdFigure>> tmpline = FixWidths(Lines, newLines.Count, isCharAWord);
                     if (tmpline.Count > 1)
                         newLines.AddRange(tmpline);
                     else
@@ -3463,8 +3463,7 @@ namespace MiviTro.Professional.vdFigures
 
             /// <summary>
             /// Returns the y of the given line's start using the same spacing rules as FixSeires.
-            /// Past the measured lines it goes on with Height. In Exact mode it always returns the
-            /// y of the last line, whatever line is passed.
+            /// Past the measured lines it goes on with Height. In Exact mode every row uses Height.
             /// </summary>
             internal gPoint GetLineStartPoint(int line)
             {
@@ -3494,7 +3493,7 @@ namespace MiviTro.Professional.vdFigures
                         break;
                     case LineSpaceFlag.Exact:
                         double length=(this.LineSpacingFactor * 5.0 / 3.0) * Height - Height;
-                        foreach (vdArray<vdFigure> ls in this.mLines)
+                        for (int j = 0; j < line + 1; j++)
                         {
                             linesHigh -= this.Height;
                             pt.y = linesHigh ;
@@ -3799,7 +3798,6 @@ namespace MiviTro.Professional.vdFigures
                                 if (gripPointIndex < gps.Count)
                                 {
                                     Vector v1 = new Vector(dx, dy, dz);
-                                    tmp.TransformVector(v1, false);
                                     gPoint knownPoint = tmp.Transform(InsertionPoint);//this remain the same, we are rotating around the last point
                                     gPoint srcPoint = new gPoint(gps[gripPointIndex]);//grip point actual translation
                                     srcPoint += v1;
@@ -4300,6 +4298,8 @@ namespace MiviTro.Professional.vdFigures
                 // between the push and the pop must pop them too.
                 Document.PushMatchXproperties(vdDocument.MatchXpropertiesFlag.None);
                 Document.UndoHistory.PushEnable(false);
+                try
+                {
                 this.mLine = new vdArray<vdFigure>();
                 // Works on a copy of the text and turns CRLF into a single '\n', so that each line
                 // break is seen once by ParseMtext.
@@ -4314,6 +4314,13 @@ namespace MiviTro.Professional.vdFigures
                 // The per-line lists Lineparagraphs and StartLines start with one entry for the
                 // first line. Addline overwrites the last entry and appends the next one, so these
                 // lists always stay one ahead of mLines until the final fix-up below.
+                this.Lineparagraphs.RemoveAll();
+                this.StartLines.RemoveAll();
+                this.tabs.RemoveAll();
+                this.paragraph = 0.0;
+                this.startline = 0.0;
+                this.mParagraphType = 0;
+                this.mIsLastParagraph = false;
                 this.Lineparagraphs.AddItem(0.0);
                 this.StartLines.AddItem(0.0);
                 try
@@ -4362,6 +4369,13 @@ namespace MiviTro.Professional.vdFigures
                 foreach (vdArray<vdFigure> Lines in this.mLines)
                     foreach (vdFigure fig in Lines)
                         fig.Update();
+                }
+                catch
+                {
+                    Document.PopMatchXproperties();
+                    Document.UndoHistory.PopEnable();
+                    throw;
+                }
 
                 Document.PopMatchXproperties();
                 Document.UndoHistory.PopEnable();
@@ -5077,7 +5091,7 @@ namespace MiviTro.Professional.vdFigures
                             else
                                 param = ((int)n).ToString();
                             resultStr += @"\" + ch2 + param;
-                            if (str[i] != ';')
+                            if (i >= str.Length || str[i] != ';')
                                 resultStr += ";";
                             i--;
                             continue;
