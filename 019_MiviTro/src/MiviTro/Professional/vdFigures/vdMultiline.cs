@@ -1735,7 +1735,7 @@ namespace MiviTro.Professional.vdFigures
                                 // Segments are built once and reused until Update clears them.
                                 // mSamplePoints was just refreshed at the render resolution, which
                                 // the cached segments do not track.
-                                if (mMultilineSegments == null)
+                                if (mMultilineSegments == null || ((MultilineStyle.Flags & VdMultilineFlags.Fill_on) != 0 && mFillpts == null))
                                     CalculateMultilineSegments(maxoffset, minoffset);
 
                                 // The selectable range is the segment count of the last element
