@@ -176,7 +176,7 @@ namespace MiviTro.Professional.vdFigures
         private double GetPointSize()
         {
 
-            double size = Document.PointStyleSize;
+            double size = (Document != null) ? Document.PointStyleSize : 1.0;
             // A negative style size is a percentage of the view size, unless a fixed align-to-view
             // size is set. For example, -5 with a view size of 200 gives 10. A positive size is
             // used as it is.
