@@ -192,14 +192,17 @@ namespace MiviTro.Professional.vdFigures
             if (pattern == null) return;
             // Fields are set directly rather than through the properties, so no history or modify
             // events are raised for them and the old pattern is not transformed. The HatchPattern
-            // assignment below then clones the source pattern and applies these copied values.
-            mhatchScale = pattern.mhatchScale;
-            mhatchAngle = pattern.mhatchAngle;
+            // assignment below clones the source pattern with the default angle and scale, and the
+            // source values are copied after it.
+            mhatchScale = 1;
+            mhatchAngle = 0;
             // The origin point is shared with the source shape, not cloned.
             mhatchOrigin = pattern.mhatchOrigin;
-            // The source's pattern already holds the source's angle and scale, and the setter
-            // applies them once more to its clone.
+            // The source's pattern already holds the source's angle and scale, so its clone
+            // needs no further transform.
             HatchPattern = pattern.HatchPattern;
+            mhatchScale = pattern.mhatchScale;
+            mhatchAngle = pattern.mhatchAngle;
         }
         public override void Dispose()
         {
