@@ -604,11 +604,11 @@ namespace MiviTro.Professional.vdFigures
 				return false;
 			}
 			vdCurves vdCurves2 = new vdCurves();
-			foreach (vdCurve item in (IEnumerable)set)
+			foreach (object item in (IEnumerable)set)
 			{
-				if ((object)item != null)
+				if (item is vdCurve)
 				{
-					vdCurves2.AddItem(item);
+					vdCurves2.AddItem((vdCurve)item);
 				}
 			}
 			return UnionEx(vdCurves2, useSamplePoints);
