@@ -435,13 +435,13 @@ namespace MiviTro.Professional.vdFigures
         {
             vdCurves curves = new vdCurves();
 
-            // An inward offset as large as the width or height would collapse the rectangle, so no
-            // curve is returned.
+            // An inward offset of half the width or height or more would collapse the rectangle,
+            // so no curve is returned.
             if (offsetDist < 0)
             {
-                if (Math.Abs(offsetDist) >= Math.Abs(Height))
+                if (2.0 * Math.Abs(offsetDist) >= Math.Abs(Height))
                     return curves;
-                if (Math.Abs(offsetDist) >= Math.Abs(Width))
+                if (2.0 * Math.Abs(offsetDist) >= Math.Abs(Width))
                     return curves;
             }
 
