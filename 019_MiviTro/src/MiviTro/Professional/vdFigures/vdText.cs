@@ -768,7 +768,8 @@ namespace MiviTro.Professional.vdFigures
                                         ECSMatrix.TransformVector(toChange, false);
                                         // Assigned to the field directly so no modify event or
                                         // history is raised in the middle of the edit.
-                                        this.mHeight = toChange.Length; //make it not notify 
+                                        if (!Globals.AreEqual(toChange.Length, 0, Globals.DefaultTextSizeEquality))
+                                            this.mHeight = toChange.Length; //make it not notify 
                                     }
                                     else if ((this.HorJustify == VdConstHorJust.VdTextHorAligned))
                                         this.mHeight = Height;//make it not notify 
