@@ -249,24 +249,30 @@ namespace MiviTro.Professional.vdObjects
                 // written; it is registered before any data arrives, so ClearCache also removes
                 // partial downloads.
                 FileStream outputStream = new FileStream(outputFile, FileMode.Create, FileAccess.Write, FileShare.Read);
-                vdTemporaryDownloadedFilesCollection.AddFile(outputFile);
-                byte[] readBytes = new byte[4096];
-                long readLenTotal = 0;
-                int iret = responseStream.Read(readBytes, 0, readBytes.Length);
-                while (iret > 0)
+                try
                 {
-                    readLenTotal = readLenTotal + iret;
-                    // The progress fraction is bytes read over Content-Length, for example 8192 of
-                    // 32768 gives 0.25.
-                    if (ContentLength.HasValue && ContentLength.Value > 0)
-                        progressmeter.SetProgressBarPercent((double)(readLenTotal) / (double)ContentLength.Value);
-                    // DoEvents keeps the window responsive during the synchronous download, so
-                    // user input can be processed between blocks.
-                    System.Windows.Forms.Application.DoEvents();
-                    outputStream.Write(readBytes, 0, iret);
-                    iret = responseStream.Read(readBytes, 0, readBytes.Length);
+                    vdTemporaryDownloadedFilesCollection.AddFile(outputFile);
+                    byte[] readBytes = new byte[4096];
+                    long readLenTotal = 0;
+                    int iret = responseStream.Read(readBytes, 0, readBytes.Length);
+                    while (iret > 0)
+                    {
+                        readLenTotal = readLenTotal + iret;
+                        // The progress fraction is bytes read over Content-Length, for example 8192 of
+                        // 32768 gives 0.25.
+                        if (ContentLength.HasValue && ContentLength.Value > 0)
+                            progressmeter.SetProgressBarPercent((double)(readLenTotal) / (double)ContentLength.Value);
+                        // DoEvents keeps the window responsive during the synchronous download, so
+                        // user input can be processed between blocks.
+                        System.Windows.Forms.Application.DoEvents();
+                        outputStream.Write(readBytes, 0, iret);
+                        iret = responseStream.Read(readBytes, 0, readBytes.Length);
+                    }
                 }
-                outputStream.Close();
+                finally
+                {
+                    outputStream.Close();
+                }
                 responseStream.Close();
                 result = outputFile;
             }
