@@ -448,9 +448,9 @@ namespace MiviTro.Professional.vdObjects
             SelectedObjectArray res;
             if (selectRenderingContext.Started)
             {
-                // sectionClips is used without a null check, even though the documentation says it
-                // may be null.
-                sectionClips.ApplySectionClips(selectRenderingContext);
+                // sectionClips may be null, in which case no clipping planes are applied.
+                if (sectionClips != null)
+                    sectionClips.ApplySectionClips(selectRenderingContext);
                 // Entities are drawn from last to first, so topmost ones are picked first.
                 for (int i = count - 1; i >= 0; i--)
                 {
