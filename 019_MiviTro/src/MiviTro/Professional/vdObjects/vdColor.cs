@@ -1608,6 +1608,11 @@ namespace MiviTro.Professional.vdObjects
 				mExtra.Blue=(byte)(rgbm &0xFF);
 				return;
 			}
+			else if (id==0xc4)
+			{
+				mType=ColorType.Background;
+				return;
+			}
 			else if (id==0xc5)
 			{
 				mType=ColorType.Foreground;
