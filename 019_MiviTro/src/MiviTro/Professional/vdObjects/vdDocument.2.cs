@@ -781,7 +781,7 @@ public sealed partial class vdDocument : vdBaseObject, IvdDocument, ISupportObje
         if (Document != null && (Document.FileProperties.FilePermissions & vdFileProperties.FilePermissionsEnum.Edit) != vdFileProperties.FilePermissionsEnum.Edit)
         {
             Document.RaiseGenericError("Action","File does not have permission to Edit");
-            return true;
+            return false;
         }
         bool bCancel = false;
         if (OnAddItem != null)
