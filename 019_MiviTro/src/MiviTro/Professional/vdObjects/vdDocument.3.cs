@@ -570,13 +570,12 @@ namespace MiviTro.Professional.vdObjects
         [Browsable(false)]
         public BlockColorOperEnum BlockColorOper
         {
-            // Only the lowest bit of the stored flags is read. DrawBlockOn (0) and DrawObjectOn
-            // (16) read as BlockColorOper, while Default (1) and 16|1 = 17 read as
-            // ObjectColorOper.
-            get { return (BlockColorOperEnum)(mBlockStdLayerOper & BlockStdLayerOperFlag.Default); }
-            // The value is ORed into the stored flags, so any DrawObjectOn bit (16) already there
-            // is kept.
-            set { mBlockStdLayerOper = mBlockStdLayerOper | (BlockStdLayerOperFlag)value; }
+            // Only the BlockColor bit (1) of the stored flags is read, so Default (6) reads as
+            // BlockLayer and 6|1 = 7 as BlockColor.
+            get { return (BlockColorOperEnum)(mBlockStdLayerOper & BlockStdLayerOperFlag.BlockColor); }
+            // The value replaces the BlockColor bit of the stored flags, so the linetype and
+            // lineweight bits already there are kept.
+            set { mBlockStdLayerOper = (mBlockStdLayerOper & ~BlockStdLayerOperFlag.BlockColor) | (BlockStdLayerOperFlag)value; }
         }
 
         /// <summary>
