@@ -921,15 +921,17 @@ namespace MiviTro.Professional.vdObjects
 
                     layout.DisableShowPrinterPaper = false;
 
-                    double w = Imgdef.PDFImageSize.x;
-                    double h = Imgdef.PDFImageSize.y;
+                    bool hasPdfSize = (gPoint)Imgdef.PDFImageSize != (gPoint)null;
+                    double w = hasPdfSize ? Imgdef.PDFImageSize.x : 0;
+                    double h = hasPdfSize ? Imgdef.PDFImageSize.y : 0;
                     Box box = new Box(newImg.BoundingBox);
                     layout.ZoomWindow(box.Min, box.Max);
                     layout.Printer.PrintScale.Numerator = 25.4;
                     layout.Printer.PrintScale.Denumerator = pdfScale;
                     // The paper size is the page size times 100, cut to whole numbers. For
                     // example, 8.5 x 11 gives 850 x 1100.
-                    layout.Printer.paperSize = new Rectangle(0, 0, (int)(w * 100), (int)(h * 100));
+                    if (hasPdfSize)
+                        layout.Printer.paperSize = new Rectangle(0, 0, (int)(w * 100), (int)(h * 100));
                     layout.Printer.PrintWindow = box;
                     layout.Printer.PrinterName = layout.Name + ".pdf";
                     layout.Entities.AddItem(newImg);
