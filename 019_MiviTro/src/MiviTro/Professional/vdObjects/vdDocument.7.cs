@@ -227,7 +227,7 @@ namespace MiviTro.Professional.vdObjects
 					fileDist = FolderName + Path.DirectorySeparatorChar + fileDist;
                     TopMostDocumet.BackupFile(fileDist);
 
-					if (OverwriteExisting || (!OverwriteExisting && vdGlobals.IsFileExist(fileDist)))
+					if (OverwriteExisting || (!OverwriteExisting && !vdGlobals.IsFileExist(fileDist)))
 					{
 						if (!retFiles.Contains(fileDist, true))
 						{
@@ -262,7 +262,7 @@ namespace MiviTro.Professional.vdObjects
 						fileDist = vdGlobals.GetFileName(iValue.FontFile);
 						fileDist = FolderName + Path.DirectorySeparatorChar + fileDist;
 						TopMostDocumet.BackupFile(fileDist);
-						if (OverwriteExisting || (!OverwriteExisting && vdGlobals.IsFileExist(fileDist)))
+						if (OverwriteExisting || (!OverwriteExisting && !vdGlobals.IsFileExist(fileDist)))
 						{
 							if (!retFiles.Contains(fileDist, true))
 							{
@@ -332,7 +332,7 @@ namespace MiviTro.Professional.vdObjects
 			// The version is stored because SaveAs with a version changes it, and the Undo below
 			// restores it.
 			mods.Store( this, "ExternalFileVersion", this.Version);
-			if (OverwriteExisting || (!OverwriteExisting && vdGlobals.IsFileExist(fileDist)))
+			if (OverwriteExisting || (!OverwriteExisting && !vdGlobals.IsFileExist(filename)))
 			{
 				if (!retFiles.Contains(filename, true))
 				{
@@ -458,9 +458,12 @@ namespace MiviTro.Professional.vdObjects
 			{
 				// This cast gives null when the data is not a MemoryStream.
 				MemoryStream memory = Clipboard.GetData(ClipboardVDMLFormat) as MemoryStream;
-				success = LoadFromMemory(memory);
-				memory.Close();
-				memory.Dispose();
+				if (memory != null)
+				{
+					success = LoadFromMemory(memory);
+					memory.Close();
+					memory.Dispose();
+				}
 			}
 			if (!success && clp_Formats.Contains(DataFormats.FileDrop, true))
 			{
