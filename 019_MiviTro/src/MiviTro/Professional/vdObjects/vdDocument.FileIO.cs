@@ -135,6 +135,7 @@ namespace MiviTro.Professional.vdObjects
             document.MergeSelection(set);
 
             document.InternalSetMeterProgress(prevmeter);
+            document.UndoHistory.PopEnable();
 
             return document;
         }
