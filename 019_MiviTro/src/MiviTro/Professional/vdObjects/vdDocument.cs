@@ -163,11 +163,9 @@ namespace MiviTro.Professional.vdObjects
 		/// </summary>
 		internal double getInsUnitScale(InsUnitsEnum Insvalue)
 		{
-			// If either side is Inches the factor is 1.0, so no conversion is applied in that
-			// case.
-			if (this.InsUnits == InsUnitsEnum.Inches)
-				return 1.0;
-			if (Insvalue == InsUnitsEnum.Inches)
+			// If both sides use the same unit the factor is 1.0, so no conversion is applied in
+			// that case.
+			if (this.InsUnits == Insvalue)
 				return 1.0;
 			// An enum value outside the InsUnitScale table causes an index error, which is caught
 			// and treated as no scaling (1.0).
