@@ -469,8 +469,8 @@ namespace MiviTro.Professional.vdObjects
 			dlg.RestoreDirectory = true;
 			if (VdrawDialogs.ShowDialog(dlg, mDocument, control) != DialogResult.OK) return null;
 			string[] versions = filter.Split('?');
-			if (dlg.FilterIndex > 0 && dlg.FilterIndex <= versions.Length)
-				version = versions[dlg.FilterIndex - 1].Trim();
+			if (dlg.FilterIndex > 0 && dlg.FilterIndex < versions.Length)
+				version = versions[dlg.FilterIndex].Trim();
 			return dlg.FileName;
 		}
 
