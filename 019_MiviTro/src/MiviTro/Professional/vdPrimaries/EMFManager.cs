@@ -1052,14 +1052,14 @@ namespace MiviTro.Professional.vdPrimaries
                             int cx = emr[0];
                             int cy = emr[1];
                             int r = emr[2];
-                            double StartAngle = emr[3];
-                            double SweepAngle = emr[4];
+                            double StartAngle = BitConverter.ToSingle(BitConverter.GetBytes(emr[3]), 0) * Math.PI / 180.0;
+                            double SweepAngle = BitConverter.ToSingle(BitConverter.GetBytes(emr[4]), 0) * Math.PI / 180.0;
                             vdArc arc = new vdArc();
                             SetDefaults(arc);
                             arc.Center = new gPoint(cx, cy, 0);
                             arc.Radius = r;
-                            arc.StartAngle = StartAngle;
-                            arc.EndAngle = SweepAngle;
+                            arc.StartAngle = -Math.Max(StartAngle, StartAngle + SweepAngle);
+                            arc.EndAngle = -Math.Min(StartAngle, StartAngle + SweepAngle);
                             AddFigure(arc, recordType, IDCount);
                             updateCurrentPen(hdc, arc);
                         }
@@ -1237,7 +1237,7 @@ namespace MiviTro.Professional.vdPrimaries
                         if (plHatch != null)
                         {
                             vdPolyhatch pl = plHatch.Clone(null) as vdPolyhatch;
-                            if (recordType == EmfPlusRecordType.EmfFillPath)
+                            if (recordType == EmfPlusRecordType.EmfFillPath || recordType == EmfPlusRecordType.EmfStrokeAndFillPath)
                                 updateCurrentFill(hdc, pl, false);
                             AddFigure(pl, recordType, IDCount);
                             updateCurrentPen(hdc, pl);
@@ -1298,6 +1298,8 @@ namespace MiviTro.Professional.vdPrimaries
                             {
                                 break;
                             }
+                            if (!InRecord(dataSize, offBmiSrc - 8L, 1, Marshal.SizeOf(typeof(BITMAPINFO))))
+                                break;
                             BITMAPINFO infoheader = (BITMAPINFO)Marshal.PtrToStructure(new IntPtr(data.ToInt64() + offBmiSrc-8), typeof(BITMAPINFO));
                             var aktmem = GDI.IMAGE_STRIDE_WIDTH(
                                     infoheader.bmiHeader.biWidth,
@@ -1309,11 +1311,11 @@ namespace MiviTro.Professional.vdPrimaries
                                 MemoryStream str = new MemoryStream();
                                 BinaryWriter bw = new BinaryWriter(str);
                                 bw.Write((short)19778);
-                                bw.Write((14 + dataSize-72));
+                                bw.Write((14 + dataSize - (offBmiSrc - 8)));
                                 bw.Write((short)0);
                                 bw.Write((short)0);
-                                bw.Write((14 + dataSize - bitSize - 72));
-                                bw.Write(pJ,72,dataSize-72);
+                                bw.Write((14 + dataSize - bitSize - (offBmiSrc - 8)));
+                                bw.Write(pJ, offBmiSrc - 8, dataSize - (offBmiSrc - 8));
                                 bw.Flush();
                                 bw.Seek(0, SeekOrigin.Begin);
                                 vdImageDef imgdef = new vdImageDef(null, "emf_" + Guid.NewGuid().ToString());
@@ -1570,8 +1572,7 @@ namespace MiviTro.Professional.vdPrimaries
                             var eventdata = (EMRSELECTCLIPPATH)Marshal.PtrToStructure(data, typeof(EMRSELECTCLIPPATH));
                             if (eventdata.iMode == CombineRgn.RGN_COPY)
                             {
-                                if (plHatch_clip != null)
-                                    plHatch_clip = plHatch.Clone(null) as vdPolyhatch;
+                                plHatch_clip = plHatch.Clone(null) as vdPolyhatch;
                             }
                             else
                             {
