@@ -863,9 +863,10 @@ namespace MiviTro.Professional.vdPrimaries
 					if (def != null)
 					{
 						// Every attribute definition in the block is expected to have a matching
-						// tag in each insert. The result of the lookup is used without a null
-						// check.
+						// tag in each insert. An insert without the tag is skipped.
 						vdAttrib attrib = ins.Attributes.FindTagName(def.TagString);
+						if (attrib == null)
+							continue;
 						attrib.MatchProperties(def, null);
 						attrib.TagString = def.TagString;
 						attrib.InVisibleMode = def.InVisibleMode;
