@@ -1365,10 +1365,14 @@ namespace MiviTro.Professional.vdPrimaries
                         if (render.IsSectionVisible(g))
                         {
                             this.PureDrawGrip(i, render.CurrentMatrix.Transform(g), render);
-                            // On a timer break this returns without PopPenstyle, so a group grip
-                            // pen pushed above may stay on the stack.
+                            // On a timer break the group grip pen pushed above is popped before
+                            // returning.
                             if (render.StatusDraw == vdRender.DrawStatus.Break)
+                            {
+                                if (isInGroup)
+                                    render.PopPenstyle();
                                 return vdRender.DrawStatus.Break;
+                            }
                             i++;
                         }
                     }
