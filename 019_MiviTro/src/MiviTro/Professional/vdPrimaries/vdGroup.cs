@@ -341,6 +341,7 @@ namespace MiviTro.Professional.vdPrimaries
             vdFigure item = mList[Index];
             mdictionary.Remove(item.Id);
             mList.RemoveAt(Index);
+            item.RemoveFromGroup(this);
         }
 
         /// <summary>
