@@ -726,10 +726,10 @@ namespace MiviTro.Professional.vdPrimaries
                 // Halves both sides until 24-bit pixel data fits the limit. For example, 4000x3000
                 // needs 36,000,000 bytes, over a limit of 10,000,000. After one halving, 2000x1500
                 // needs 9,000,000 and the loop stops. A limit of zero or less keeps the full size.
-                while (config_width * config_height * 3 > maxImageMemBytes)
+                while (config_width * config_height * 3 > maxImageMemBytes && (config_width > 1 || config_height > 1))
                 {
-                    config_width /= 2;
-                    config_height /= 2;
+                    config_width = Math.Max(1, config_width / 2);
+                    config_height = Math.Max(1, config_height / 2);
                 }
             }
             System.Drawing.Imaging.PixelFormat _pf = System.Drawing.Imaging.PixelFormat.Format24bppRgb;
