@@ -687,20 +687,20 @@ namespace RevitLinkOM
                         // a power factor of 1, and Util.eom_errors flags the run.
                         Util.eom_errors = true;
                         Util.Log("****** Error setting eom load attributes: (zero will be used to continue...). Revit error message: " + e.Message);
-                        x.Add(new XAttribute("true_load", 0));
-                        x.Add(new XAttribute("true_load_a", 0));
-                        x.Add(new XAttribute("true_load_b", 0));
-                        x.Add(new XAttribute("true_load_c", 0));
-                        x.Add(new XAttribute("apparent_load", 0));
-                        x.Add(new XAttribute("apparent_load_a", 0));
-                        x.Add(new XAttribute("apparent_load_b", 0));
-                        x.Add(new XAttribute("apparent_load_c", 0));
-                        x.Add(new XAttribute("apparent_current", 0));
-                        x.Add(new XAttribute("apparent_current_a", 0));
-                        x.Add(new XAttribute("apparent_current_b", 0));
-                        x.Add(new XAttribute("apparent_current_c", 0));
-                        x.Add(new XAttribute("pf", 1));
-                        x.Add(new XAttribute("rating", 0));
+                        setXElementValue("true_load", "0");
+                        setXElementValue("true_load_a", "0");
+                        setXElementValue("true_load_b", "0");
+                        setXElementValue("true_load_c", "0");
+                        setXElementValue("apparent_load", "0");
+                        setXElementValue("apparent_load_a", "0");
+                        setXElementValue("apparent_load_b", "0");
+                        setXElementValue("apparent_load_c", "0");
+                        setXElementValue("apparent_current", "0");
+                        setXElementValue("apparent_current_a", "0");
+                        setXElementValue("apparent_current_b", "0");
+                        setXElementValue("apparent_current_c", "0");
+                        setXElementValue("pf", "1");
+                        setXElementValue("rating", "0");
                     }
                     x.Add(new XAttribute("num", _revit.Elements.Size.ToString()));
                     x.Add(new XAttribute("system_type", _revit.SystemType));
