@@ -1151,25 +1151,24 @@ namespace RevitLinkOM
           }
           catch (Exception arg)
           {
-            // When any load read fails, every load attribute from the try is replaced with zero
-            // and pf is set to 1, so the export still has a full set. If the failure came after
-            // some attributes were already added, re-adding one throws out of this handler.
+            // When any load read fails, every load attribute from the try is set to zero
+            // and pf to 1, so the export still has a full set.
             UtilBrowser.eom_errors = true;
             UtilBrowser.Log("****** Error setting eom load attributes: (zero will be used to continue...). Revit error message: " + arg.Message);
-            x.Add(new XAttribute("true_load", 0));
-            x.Add(new XAttribute("true_load_a", 0));
-            x.Add(new XAttribute("true_load_b", 0));
-            x.Add(new XAttribute("true_load_c", 0));
-            x.Add(new XAttribute("apparent_load", 0));
-            x.Add(new XAttribute("apparent_load_a", 0));
-            x.Add(new XAttribute("apparent_load_b", 0));
-            x.Add(new XAttribute("apparent_load_c", 0));
-            x.Add(new XAttribute("apparent_current", 0));
-            x.Add(new XAttribute("apparent_current_a", 0));
-            x.Add(new XAttribute("apparent_current_b", 0));
-            x.Add(new XAttribute("apparent_current_c", 0));
-            x.Add(new XAttribute("pf", 1));
-            x.Add(new XAttribute("rating", 0));
+            setXElementValue("true_load", "0");
+            setXElementValue("true_load_a", "0");
+            setXElementValue("true_load_b", "0");
+            setXElementValue("true_load_c", "0");
+            setXElementValue("apparent_load", "0");
+            setXElementValue("apparent_load_a", "0");
+            setXElementValue("apparent_load_b", "0");
+            setXElementValue("apparent_load_c", "0");
+            setXElementValue("apparent_current", "0");
+            setXElementValue("apparent_current_a", "0");
+            setXElementValue("apparent_current_b", "0");
+            setXElementValue("apparent_current_c", "0");
+            setXElementValue("pf", "1");
+            setXElementValue("rating", "0");
           }
           x.Add(new XAttribute("num", _revit.Elements.Size.ToString()));
           x.Add(new XAttribute("system_type", _revit.SystemType));
