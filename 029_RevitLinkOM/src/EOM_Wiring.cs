@@ -77,7 +77,8 @@ public class WiringForm : Form
         textBox1.TextChanged += (s, e) => FollowPreview();
         listBox1.SelectedIndexChanged += (s, e) => FollowPreview();
         checkBoxRing.CheckedChanged += (s, e) => FollowPreview();
-        FormClosed += (s, e) => { if (previewShown) Run(() => ClearPreview()); };
+        // The clear is queued without the form's checks, because the form is disposed before it runs.
+        FormClosed += (s, e) => { if (previewShown) { if (Queue == null) ClearPreview(); else Queue.Run(app => ClearPreview()); } };
     }
 
     // Everything this window does to the model - changing circuits, drawing a preview, picking - has to wait
@@ -266,7 +267,8 @@ public class WiringForm : Form
         // One system, from the device that was picked when the window was opened.
         if (Targets == null)
         {
-            Util.setWiringPath(SystemElement, WireElevationAbsolute, checkBoxRing.Checked, containment, selections);
+            try { Util.setWiringPath(SystemElement, WireElevationAbsolute, checkBoxRing.Checked, containment, selections); }
+            catch { trans.RollBack(); throw; }
         }
         else
         {
@@ -317,7 +319,9 @@ public class WiringForm : Form
         {
             if (containment != null && containment.Count > 0)
             {
-                textBox1.Text = Math.Round(containment[0].Z * 1000 * Util.InchToM).ToString();
+                // The box holds the height above the element's floor, which is preselected below.
+                Level floor = doc.Document.GetElement(Element.LevelId) as Level;
+                textBox1.Text = Math.Round((containment[0].Z - (floor == null ? 0 : floor.Elevation)) * 1000 * Util.InchToM).ToString();
             }
 
             FilteredElementCollector collector = new FilteredElementCollector(doc.Document);
@@ -339,7 +343,7 @@ public class WiringForm : Form
             {
                 // This raises SelectedIndexChanged, which fills label3; no preview is shown yet,
                 // so nothing redraws.
-                listBox1.SelectedIndex = levels.IndexOf(screen);
+                listBox1.SelectedIndex = levels.FindIndex(l => l.Id == screen.Id);
             }
 
             if (Targets != null)
