@@ -700,17 +700,23 @@ namespace EOMRevitBrowserWFC
                 TreeNode n = h.TreeNode;
                 tv_eom.CollapseAll();
                 tv.SelectedNode = n;
+                // A panel without a simplified copy leaves the simplified selection as it is.
+                TreeNode copy = null;
                 foreach (TreeNode key in tree_pair.Keys)
                 {
                     if (tree_pair[key] == n)
                     {
-                        tv_eom.SelectedNode = key;
+                        copy = key;
                         break;
                     }
                 }
-                tv_eom.SelectedNode.EnsureVisible();
-                tv_eom.Select();
-                tv_eom.SelectedNode.Expand();
+                if (copy != null)
+                {
+                    tv_eom.SelectedNode = copy;
+                    tv_eom.SelectedNode.EnsureVisible();
+                    tv_eom.Select();
+                    tv_eom.SelectedNode.Expand();
+                }
             }
         }
 
