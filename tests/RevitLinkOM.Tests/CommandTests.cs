@@ -141,6 +141,28 @@ namespace RevitLinkOM.Tests
         }
 
         [Fact]
+        public void ContainmentFill_ReadsACableSizeWrittenWithADecimalComma()
+        {
+            using (var m = new Model())
+            {
+                CableTray tray = TrayWithLightingCircuit(m, "1x3C x 2,5");
+                m.UiDoc.Selection.SetElementIds(new[] { tray.Id });
+                RevitLinkOM.ContainmentFill.CircuitCables found = null;
+                using (var boxes = new MessageBoxes(f =>
+                {
+                    if (f.GetType().Name != "ContainmentFillForm") return;
+                    var session = (RevitLinkOM.ContainmentFill.ContainmentFillSession)f.GetType().GetProperty("Session").GetValue(f);
+                    found = session.Items.Single().AllCircuits.Single();
+                    f.Close();
+                }))
+                {
+                    Assert.True(Run(new ContainmentFillCommand(), m) == Result.Succeeded, string.Join(" | ", boxes.Texts));
+                }
+                Assert.Equal(2.5, found.Cables.Single().Csa);
+            }
+        }
+
+        [Fact]
         public void WireTypes_AddsAWireTypeForEachCableAndInstallationReference()
         {
             using (var m = new Model())
@@ -331,7 +353,7 @@ namespace RevitLinkOM.Tests
         }
 
         /// <summary>A 100 x 50 tray from DB1 to the luminaires, with the lighting circuit's cable and wiring path along it.</summary>
-        static CableTray TrayWithLightingCircuit(Model m)
+        static CableTray TrayWithLightingCircuit(Model m, string makeup = "1x3C x 2.5")
         {
             using (var t = new Transaction(m.Doc, "containment"))
             {
@@ -342,7 +364,7 @@ namespace RevitLinkOM.Tests
                 EOMRevitBrowserWFC.EOMRevitBrowserWF.doc = m.UiDoc;
                 RevitLinkOM.elementOM.SetParameters(m.Lighting, new Dictionary<string, string>
                 {
-                    { "[eom] Cable makeup", "1x3C x 2.5" },
+                    { "[eom] Cable makeup", makeup },
                     { "[eom] Cable type", "6242Y" },
                 }, BuiltInCategory.OST_ElectricalCircuit);
                 m.Lighting.SetCircuitPath(new List<XYZ> { new XYZ(30, 0, 0), new XYZ(30, 2, 9.8), new XYZ(47, 2, 9.8), new XYZ(47, 10, 9) });
