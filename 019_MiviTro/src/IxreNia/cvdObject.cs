@@ -25,7 +25,7 @@ namespace IxreNia
         {
             get
             {
-                return ((System.IntPtr)(System.Runtime.InteropServices.Marshal.GetIUnknownForObject(this.Wrapper))).ToInt32();
+                return unchecked((int)((System.IntPtr)(System.Runtime.InteropServices.Marshal.GetIUnknownForObject(this.Wrapper))).ToInt64());
             }
         }
         
