@@ -32,7 +32,7 @@ namespace IxreNia
 
         public object WrapperObject { get { return Wrapper; } }
 
-        public int objectptr { get { return Marshal.GetIUnknownForObject(Wrapper).ToInt32(); } }
+        public int objectptr { get { return unchecked((int)Marshal.GetIUnknownForObject(Wrapper).ToInt64()); } }
 
         public object PrintScale
         {
