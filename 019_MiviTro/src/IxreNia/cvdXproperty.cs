@@ -26,7 +26,7 @@ namespace IxreNia
 
         public int objectptr
         {
-            get { return Marshal.GetIUnknownForObject(Wrapper).ToInt32(); }
+            get { return unchecked((int)Marshal.GetIUnknownForObject(Wrapper).ToInt64()); }
         }
 
         public string Name
