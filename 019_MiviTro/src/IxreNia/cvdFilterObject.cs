@@ -40,7 +40,7 @@ namespace IxreNia
         /// Each call takes a new COM reference through GetIUnknownForObject, and the pointer is cut
         /// to 32 bits by the int cast.
         /// </summary>
-        public int objectptr => (int)Marshal.GetIUnknownForObject(Wrapper);
+        public int objectptr => unchecked((int)Marshal.GetIUnknownForObject(Wrapper).ToInt64());
 
         /// <summary>
         /// Each list setter empties the list and then adds the new strings in full, so assigning an
