@@ -54,9 +54,9 @@ namespace IxreNia
         {
             get
             {
-                // ToInt32 throws OverflowException in a 64-bit process when the pointer does not
-                // fit in 32 bits. The AddRef taken by GetIUnknownForObject is never released here.
-                return System.Runtime.InteropServices.Marshal.GetIUnknownForObject(Wrapper).ToInt32();
+                // The pointer is truncated to 32 bits in a 64-bit process. The AddRef taken by
+                // GetIUnknownForObject is never released here.
+                return unchecked((int)System.Runtime.InteropServices.Marshal.GetIUnknownForObject(Wrapper).ToInt64());
             }
         }
 
