@@ -573,9 +573,9 @@ namespace IxreNia
 		{
 			get
 			{
-                // This copies the name into a new string, and it throws if the arrow block is
-                // null.
-                string S = new string(Wrapper.ArrowBlock.Name.ToCharArray());
+                // This copies the name into a new string; an empty string when there is no arrow
+                // block.
+                string S = Wrapper.ArrowBlock == null ? string.Empty : new string(Wrapper.ArrowBlock.Name.ToCharArray());
 				return S;
 			}
 			set
@@ -602,12 +602,13 @@ namespace IxreNia
 		{
             get
             {
-                string S = new string(Wrapper.TextStyle.Name.ToCharArray());
+                string S = Wrapper.TextStyle == null ? string.Empty : new string(Wrapper.TextStyle.Name.ToCharArray());
                 return S;
             }
             set
             {
-                // An unknown style name stores a null text style, so the getter will then throw.
+                // An unknown style name stores a null text style, which the getter reads as an
+                // empty string.
                 Wrapper.TextStyle = Wrapper.Document.TextStyles.FindName(value);
             }
 		}
