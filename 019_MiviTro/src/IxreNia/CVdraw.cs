@@ -435,12 +435,13 @@ namespace IxreNia
         {
             IxveVo.vdFigure source = sourceObj;
             int i = GetItemIndex(sourceObj);
+            if (GetItemIndex(destObj) < 0)
+                return false;
             // The source is taken out before the destination is looked up, so the destination
             // index already reflects the shorter list. If the source is not in the block, RemoveAt
             // gets -1.
             Wrapper.Entities.RemoveAt(i);
             int newIndex = GetItemIndex(destObj);
-            // If destObj is not found, newIndex is -1 and InsertAt is given -1.
             Wrapper.Entities.InsertAt(newIndex, source.WrapperObject);
             return true;
         }
