@@ -28,7 +28,7 @@ using MiviTro.Professional.Constants;
 
 namespace VdProControl
 {
-    [Guid("0A38BA85-110C-4257-B8C4-9986158ED7DF"), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(_DVdraw)), ComSourceInterfaces(typeof(_DVdrawEvents)), ProgId("VdProControl"), ComVisible(true), System.Security.Permissions.UIPermission(System.Security.Permissions.SecurityAction.Assert, Window = System.Security.Permissions.UIPermissionWindow.AllWindows), System.Security.Permissions.PermissionSet(System.Security.Permissions.SecurityAction.Assert, Name = "FullTrust"), System.Security.Permissions.SecurityPermission(System.Security.Permissions.SecurityAction.Assert, UnmanagedCode = true), ToolboxBitmap(typeof(MiviTro.Professional.Resources.toolboximage), "toolboximage")]
+    [Guid("0A38BA85-110C-4257-B8C4-9986158ED7DF"), ClassInterface(ClassInterfaceType.None), ComDefaultInterface(typeof(_DVdraw)), ComSourceInterfaces(typeof(_DVdrawEvents)), ProgId("VdProControl"), ComVisible(true), System.Security.Permissions.UIPermission(System.Security.Permissions.SecurityAction.Assert, Window = System.Security.Permissions.UIPermissionWindow.AllWindows), System.Security.Permissions.PermissionSet(System.Security.Permissions.SecurityAction.Demand, Name = "FullTrust"), System.Security.Permissions.SecurityPermission(System.Security.Permissions.SecurityAction.Assert, UnmanagedCode = true), ToolboxBitmap(typeof(MiviTro.Professional.Resources.toolboximage), "toolboximage")]
     public sealed class VdProControl : System.Windows.Forms.UserControl, _DVdraw, MiviTro.Professional.vdObjects.IWrapperObjectPtr
     {
 
