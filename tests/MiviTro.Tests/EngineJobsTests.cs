@@ -114,6 +114,31 @@ namespace MiviTro.Tests
         }
 
         [Fact]
+        public void Extents_after_inserting_a_figure_at_the_front_cover_all_figures()
+        {
+            vdDocument doc = DocumentWithFigures();
+            doc.Model.Entities.InsertAt(0, new vdCircle(doc, new gPoint(5, 1, 0), 0.5));
+            Box box = doc.Model.GetExtents();
+            Assert.Equal(0.0, box.Min.x, 6);
+            Assert.Equal(-3.0, box.Min.y, 6);
+            Assert.Equal(23.0, box.Max.x, 6);
+            Assert.Equal(5.0, box.Max.y, 6);
+        }
+
+        [Fact]
+        public void Loading_a_pattern_file_adds_each_of_its_patterns()
+        {
+            vdDocument doc = NewDocument();
+            string pat = "*TESTA, first\n0, 0,0, 0,2\n*TESTB, second\n45, 0,0, 0,1, 1,-0.5\n90, 0,0, 0,1\n";
+            using (MemoryStream stream = new MemoryStream(System.Text.Encoding.ASCII.GetBytes(pat)))
+                Assert.True(doc.HatchPatterns.Load(stream, false));
+            Assert.Equal(1, doc.HatchPatterns.FindName("TESTA").PatternLines.Count);
+            vdHatchPattern second = doc.HatchPatterns.FindName("TESTB");
+            Assert.NotNull(second);
+            Assert.Equal(2, second.PatternLines.Count);
+        }
+
+        [Fact]
         public void Gdi_render_draws_the_figures_on_the_background()
         {
             vdDocument doc = DocumentWithFigures();
