@@ -40,6 +40,21 @@ namespace Engine.Satellites.Tests
         }
 
         [Fact]
+        public void ComClientReordersTheFiguresOfABlock()
+        {
+            vdDocument doc = new vdDocumentComponent().Document;
+            doc.New();
+            IxveVo.vdDocument com = new IxreNia.cvdDocument(doc);
+            IxveVo.vdBlock block = com.Blocks.Add("PAIR", new double[] { 0, 0, 0 });
+            IxveVo.vdLine first = block.AddLine(new double[] { 0, 0, 0 }, new double[] { 1, 0, 0 });
+            IxveVo.vdLine second = block.AddLine(new double[] { 0, 1, 0 }, new double[] { 1, 1, 0 });
+            Assert.True(block.MoveBefore((IxveVo.vdFigure)second, (IxveVo.vdFigure)first));
+            vdBlock wrapped = doc.Blocks.FindName("PAIR");
+            Assert.Same(second.WrapperObject, wrapped.Entities[0]);
+            Assert.Same(first.WrapperObject, wrapped.Entities[1]);
+        }
+
+        [Fact]
         public void ActiveXControlInAFormOpensADrawingAndDrawsItsFigures()
         {
             string file = Path.Combine(mFolder, "opened.vdml");
