@@ -124,7 +124,7 @@ namespace talveRia
                                 MiviTro.Professional.vdPrimaries.vdLineType l = Doc.LineTypes.FindName(rr.m_stylename);
                                 // m_segment indexes the line type segment that takes the text
                                 // style. Out-of-range indexes are ignored.
-                                if (l.Segments.Count > rr.m_segment)
+                                if (l != null && l.Segments.Count > rr.m_segment)
                                     l.Segments[rr.m_segment].ShapeStyle = Style.GrTextStyle;
                             }
 
