@@ -159,12 +159,12 @@ namespace talveRia
 				// second 280, carrying the lock flag, follows group 74.
 				AddRecord(280,0D);
 			}			
-			string prompt= txt.TextString;
+			string prompt= txt.PromptString;
 			string tag= txt.TagString;
 			
 			// Line breaks are removed from the prompt and the tag with no replacement, so "A\nB"
 			// becomes "AB".
-			prompt=txt.TextString.Replace("\r\n","");
+			prompt=prompt.Replace("\r\n","");
 			prompt=prompt.Replace("\n","");
 			tag=tag.Replace("\r\n","");
 			tag=tag.Replace("\n","");
