@@ -340,7 +340,7 @@ namespace talveRia
             }
 
             // An attribute definition carries its prompt in group 3 and its tag in group 2.
-            AddRecord(3, att.TextString);
+            AddRecord(3, att.PromptString);
             AddRecord(2, att.TagString);
 
             // The field flags are a bit sum: 1 means invisible and 2 means constant. An invisible,
