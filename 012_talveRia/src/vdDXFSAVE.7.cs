@@ -526,10 +526,10 @@ namespace talveRia
 			{
 				AddRecord(280, 0.0);
 			}
-            string vStr = Ent.TextString;
+            string vStr = Ent.PromptString;
             string vTag = Ent.TagString;
             // Line breaks are removed so the value fits on a single DXF line.
-            vStr = Ent.TextString.Replace("\r\n", "");
+            vStr = vStr.Replace("\r\n", "");
             vStr = vStr.Replace("\n", "");
             vTag = vTag.Replace("\r\n", "");
             vTag = vTag.Replace("\n", "");
