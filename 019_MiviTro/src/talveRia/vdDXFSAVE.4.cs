@@ -532,12 +532,12 @@ namespace talveRia
                 AddRecord(2, ("HATCHBACKGROUNDCOLOR"));
                 AddRecord(70, "0");
             }
-            // "ACAD" is skipped here because the fixed records above already handle it. Empty
-            // names are skipped but still counted in lines.
+            // "ACAD" is written here when the document supplies it, since the fixed record above
+            // is then skipped. Empty names are skipped but still counted in lines.
             string strg = "";
             foreach (string str in FixedXpropertyNames)
             {
-                if (!str.Equals("ACAD") && str != "" && str != string.Empty)
+                if (str != "" && str != string.Empty)
                 {
                     strg = str;
                     // A trailing CR/LF is removed from the name written. All CR/LF pairs in the
