@@ -277,7 +277,7 @@ namespace talveRia
                     if (version == 14)
                         lname = "*Paper_Space";
                     else
-                        if (layt.Name == MainDoc.ActiveLayOut.Name ||  MainDoc.ActiveLayOut is MiviTro.Professional.vdPrimaries.vdLayoutSplit)
+                        if (layt.Name == MainDoc.ActiveLayOut.Name ||  (MainDoc.ActiveLayOut is MiviTro.Professional.vdPrimaries.vdLayoutSplit && layt.Name == "Layout1"))
                             lname = "*Paper_Space";
                         else
                         {
@@ -579,13 +579,13 @@ namespace talveRia
 			// and paper space entities before closing the section.
 			if (!AddInitial) return;
 			lay = this.MainDoc.ActiveLayOut;
-			// When model space is active, the first non-deleted layout supplies the *Paper_Space
-			// contents. This matches the naming in AddBlocks.
+			// When model space is active, the first non-deleted layout that is not split supplies
+			// the *Paper_Space contents. This matches the naming in AddBlocks.
 			if (lay.Name.ToLower(CultureInfo.InvariantCulture) =="model")
 			{
 				foreach(vdLayout tlay in this.MainDoc.LayOuts)
 				{
-					if (tlay.Deleted) continue;
+					if (tlay.Deleted || tlay is vdLayoutSplit) continue;
 					lay = tlay;
 					break;
 				}
