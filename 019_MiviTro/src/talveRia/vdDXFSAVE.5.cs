@@ -552,9 +552,9 @@ namespace talveRia
                     AddRecord(100, "AcDb2dVertex");
                 }
 
-                // Sample points are written as they are, without the ECS transform applied to the
-                // control vertices above.
+                // Sample points take the same ECS transform as the control vertices above.
                 pt = new MiviTro.Geometry.Vertex(point[i]);
+                pt = ecsM.Transform(pt);
 
                 AddRecord(10, pt.x);
                 AddRecord(20, pt.y);
