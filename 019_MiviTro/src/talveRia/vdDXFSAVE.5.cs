@@ -333,9 +333,9 @@ namespace talveRia
             if (poly.Flag == VdConstPlineFlag.PlFlagCLOSE && !poly.VertexList.IsClosed())
                 ctrlPoints++;
 
-            // Control-point splines report zero fit points, because the fit point loop below is
-            // skipped for them.
-            if (poly.SPlineFlag == VdConstSplineFlag.SFlagCONTROLPOINTS)
+            // Control-point and quadratic splines report zero fit points, because the fit point
+            // loop below is skipped for them.
+            if (poly.SPlineFlag == VdConstSplineFlag.SFlagCONTROLPOINTS || degreeOfCurve == 2)
                 ctrlPoints = 0;
             AddRecord(74, ctrlPoints.ToString());
 
