@@ -695,10 +695,9 @@ namespace talveRia
                                 }
                                 startang = (startang * 180) / Math.PI;
                                 endang = (endang * 180) / Math.PI;
-                                // The next edge is checked against this point. It uses the
-                                // mirrored end angle, so it matches the arc's real end only when
-                                // the angles were flipped above.
-                                lstpnt = gPoint.Polar(mArc.Center, (360-endang)*Math.PI/180, mArc.Radius);
+                                // The next edge is checked against this point, the arc's real end:
+                                // the end angle, or that angle mirrored back when flipped above.
+                                lstpnt = gPoint.Polar(mArc.Center, (isccw == 1 ? endang : 360-endang)*Math.PI/180, mArc.Radius);
                                 
                                 // DXF reads arcs from 50 to 51, so an end angle below the start
                                 // angle is moved up one full turn. For example, start 300° and end
