@@ -632,7 +632,11 @@ namespace talveRia
                     else
                     {
                         AddRecord(92, "1");//loop type
-                        AddRecord(93, curve.Count.ToString());
+                        // A rect counts as one edge per side.
+                        int edges = curve.Count;
+                        foreach (vdCurve curv in curve)
+                            if (GetFigureType(curv) == figuretype.rect) edges += 3;
+                        AddRecord(93, edges.ToString());
                     }
                     gPoint lstpnt = null;
 
@@ -901,10 +905,27 @@ namespace talveRia
 
                                 Vertexes vs = new Vertexes();
                                 vs.AddRange(pts);
+                                vs = fixpoints(vs, normal);
+                                if (!isPolyline)
+                                {
+                                    // Inside an edge loop the closed rect is written as four line
+                                    // edges, as counted in 93 above.
+                                    for (int i = 0; i < 4; i++)
+                                    {
+                                        AddRecord(72, "1");
+                                        gPoint v1 = rect.ECSMatrix.Transform(vs[i % vs.Count]);
+                                        AddRecord(10, v1.x);
+                                        AddRecord(20, v1.y);
+                                        v1 = rect.ECSMatrix.Transform(vs[(i + 1) % vs.Count]);
+                                        AddRecord(11, v1.x);
+                                        AddRecord(21, v1.y);
+                                    }
+                                    lstpnt = null;
+                                    break;
+                                }
 
                                 AddRecord(72, "0");
                                 AddRecord(73, "1");
-                                vs = fixpoints(vs, normal);
 
                                 Matrix tr = new Matrix();
                                 tr.ApplyECS2WCS(normal);
