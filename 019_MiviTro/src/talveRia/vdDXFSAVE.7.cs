@@ -679,7 +679,7 @@ namespace talveRia
                                 string handle = xRefLayers[s];
                                 if (handle != null && handle != "")
                                 {
-                                    AddRecord(331, ly.Handle.ToStringValue());
+                                    AddRecord(331, handle);
                                 }
                             }
                             ly = null;
