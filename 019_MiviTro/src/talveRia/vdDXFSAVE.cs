@@ -834,7 +834,7 @@ if (fig.Label != "")
     AddRecord(1000, fig.Label);
 }
 IvdHatchFigure vdfig = (fig as IvdHatchFigure);
-if (vdfig != null)
+if (vdfig != null && vdfig.HatchProperties != null)
 {
     if (vdfig.HatchProperties.Solid2dTransparency != (byte)255)
     {
