@@ -194,8 +194,8 @@ namespace talveRia
                     if (isArcLength) vdimension.AngularType = VdConstDimAngularType.Length;
                     break;
                 case 6:
-                // 70 and 102 are ordinate with bit 64 set, which marks an X-type ordinate. iType >
-                // 64 below relies on this.
+                // 70 and 102 are ordinate with bit 64 set, which marks an X-type ordinate. The bit
+                // test below relies on this.
                 case 38:
                 case 70:
                 case 102:
@@ -255,7 +255,7 @@ namespace talveRia
                     // X-type ordinate: the text is turned 90 degrees and the leader jogs along y.
                     // Otherwise it jogs along x. The jog offsets are 4 and 2 arrow sizes away from
                     // pt4, toward pt3.
-                    if (iType > 64)
+                    if ((iType & 64) == 64)
                     {
                         vdlabelText.Rotation = 1.5707963267949;
                         if (pt3.y < pt4.y)
