@@ -316,6 +316,7 @@ namespace talveRia {
             ReadCurrentRecord();
             while (pathno < NumOfPaths) {
                 vdCurves curves = new vdCurves();
+                bool recordAhead = false;
 
                 // Each path must begin with a 92 flag record. Any other code ends the import of
                 // this hatch with false, with the partial paths already added.
@@ -379,6 +380,9 @@ namespace talveRia {
                         if (CurrentRecord.CodeStr != 72) ReadCurrentRecord();
                         if (CurrentRecord.CodeStr != 72) return false;
                         curvetype = int.Parse(CurrentRecord.ValueStr, NumberStyles.Any);
+                        // A spline edge ends with the record after it already current, unless a
+                        // fit-data count (files of version 24 and later) stands there.
+                        recordAhead = (curvetype == 4 && version < 24);
 
                         DoubleArray knotvals = new DoubleArray(), Weightvals = new DoubleArray();
                         vdPolyline arb_NURBSGEL = null;
@@ -613,7 +617,7 @@ namespace talveRia {
                 // After the path data, an optional 97 group gives the count of source boundary
                 // objects. It is followed by their 330 handles, and only the last handle read is
                 // kept in hatchedhandle.
-                ReadCurrentRecord();
+                if (!recordAhead) ReadCurrentRecord();
                 if (CurrentRecord.CodeStr == 97) {	// Number of source "Bondary Objects"
                     hatchentities = int.Parse(CurrentRecord.ValueStr, NumberStyles.Any);
                     ReadCurrentRecord();
