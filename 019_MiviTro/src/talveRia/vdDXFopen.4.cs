@@ -102,8 +102,7 @@ namespace talveRia
                 var hatch = entity as vdObjects.IvdHatchFigure;
                 if (hatch != null)
                 {
-                    // Parsed only for hatch figures; for other entities the value is ignored and
-                    // the code falls through to the later name checks.
+                    // Parsed only for hatch figures; for other entities the value is ignored.
                     byte alpha = byte.Parse(rec.ValueStr);
                     if (hatch.HatchProperties != null)
                     {
@@ -117,6 +116,7 @@ namespace talveRia
                         hatch.HatchProperties.Solid2dTransparency = alpha;
                     }
                 }
+                return true;
             }
 
 
@@ -611,7 +611,7 @@ namespace talveRia
             {
                 this.ReadCurrentRecord();
                 // A linetype from a 1071 record is applied only to figures; in that case, the
-                // cursor stays on that record and the code goes on to the next checks.
+                // cursor stays on that record.
                 if (rec.CodeStr == 1071 && figure != null)
                 {
                     figure.LineType = this.ConvertLineType(rec.ValueStr, this.MainDoc.LineTypes);
@@ -623,6 +623,7 @@ namespace talveRia
                     while (rec.CodeStr != 0 && rec.CodeStr != 1001);
                     return true;
                 }
+                return true;
             }
             if (xDataName == "HATCHBACKGROUNDCOLOR")
             {
