@@ -192,6 +192,8 @@ public partial class vdDXFopen
         {
             pnts.Add(inpt);
             newpline.VertexList = pnts;
+            if (weights.Count == vertindex + 1)
+                newpline.Weights = weights;
             newpline.SPlineFlag = VdConstSplineFlag.SFlagCONTROLPOINTS;
             // Degree 1 gives standard and 2 quadratic, and any other degree gives cubic. A missing
             // code 71 leaves degree 2.
@@ -212,8 +214,9 @@ public partial class vdDXFopen
         if (knots.Count > 0)
             newpline.Knots = knots;
 
-        // Closing is set only when the first and last control points do not already coincide.
-        if (closed && (!Globals.AreEqualPoint(pnts.Last().AsgPoint(), pnts[0].AsgPoint())))
+        // Closing is set only when the first and last control points do not already coincide, or
+        // when there are no control points.
+        if (closed && (pnts.Count == 0 || !Globals.AreEqualPoint(pnts.Last().AsgPoint(), pnts[0].AsgPoint())))
             newpline.Flag = VdConstPlineFlag.PlFlagCLOSE;
 
         var lay = MainDoc.LayOuts.FindName(layoutname);
