@@ -149,15 +149,14 @@ namespace talveRia
             {
                 if (myhatch.HatchProperties.HatchPattern.PatternLines.Count == 0)
                 {
-                    // Code 77 value 1 marks a double user hatch. The angle of the first pattern
-                    // line then picks the fill: 0° gives a cross, 45° gives a diagonal cross, and
-                    // any other angle gives a double hatch, each within 0.01°.
+                    // Code 77 value 1 marks a double user hatch. The hatch angle then picks the
+                    // fill, as there is no pattern line: 0° gives a cross, 45° gives a diagonal
+                    // cross, and any other angle gives a double hatch, each within 0.01°.
                     if (solidfill != 1)
                         myhatch.HatchProperties.FillMode = VdConstFill.VdFillModeSingleHatch;
                     else
                     {
                         double hangle = Globals.RadiansToDegrees(myhatch.HatchProperties.HatchAngle);
-                        hangle = Globals.RadiansToDegrees(myhatch.HatchProperties.HatchPattern.PatternLines[0].Angle);
                         if (Globals.AreEqualAngle(hangle, 0.0, 0.01))
                             myhatch.HatchProperties.FillMode = VdConstFill.VdFillModeHatchCross;
                         else
