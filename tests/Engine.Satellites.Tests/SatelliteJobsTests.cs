@@ -106,6 +106,25 @@ namespace Engine.Satellites.Tests
             AssertSampleFigures(back);
         }
 
+        // A closed SPLINE given by its fit points alone, with no control points.
+        const string ClosedFitSplineDxf =
+            "0\nSECTION\n2\nENTITIES\n" +
+            "0\nSPLINE\n8\n0\n70\n9\n71\n3\n74\n4\n11\n0.0\n21\n0.0\n31\n0.0\n11\n4.0\n21\n3.0\n31\n0.0\n11\n8.0\n21\n0.0\n31\n0.0\n11\n4.0\n21\n-3.0\n31\n0.0\n" +
+            "0\nENDSEC\n0\nEOF\n";
+
+        [Fact]
+        public void DxfClosedSplineOfFitPointsOpensClosed()
+        {
+            string file = Path.Combine(mFolder, "fitspline.dxf");
+            File.WriteAllText(file, ClosedFitSplineDxf);
+            vdDocument doc = NewDocument();
+            Assert.True(doc.Open(file));
+            vdPolyline spline = Find<vdPolyline>(doc);
+            Assert.NotNull(spline);
+            Assert.Equal(4, spline.VertexList.Count);
+            Assert.Equal(VdConstPlineFlag.PlFlagCLOSE, spline.Flag);
+        }
+
         [Fact]
         public void DwgWithoutTheNativeConverterFailsAndDxfStillSaves()
         {
