@@ -307,7 +307,7 @@ namespace talveRia
             MiviTro.Geometry.DoubleArray knots;
             MiviTro.Geometry.Vector ss, sp;
 
-            poly.getSplineData(out sampledPoints, out weights, out knots, out ss, out sp);
+            poly.getSplineData(out sampledPoints, out knots, out weights, out ss, out sp);
 
             //Number of knots
 
