@@ -126,6 +126,25 @@ namespace Engine.Satellites.Tests
         }
 
         [Fact]
+        public void DxfSavedWeightedSplineReadsBackWithItsWeights()
+        {
+            vdDocument doc = NewDocument();
+            vdPolyline spline = new vdPolyline(doc, new gPoints(new gPoint[] { new gPoint(0, 0, 0), new gPoint(4, 3, 0), new gPoint(8, 0, 0), new gPoint(12, 4, 0), new gPoint(6, 8, 0) }));
+            spline.SPlineFlag = VdConstSplineFlag.SFlagCONTROLPOINTS;
+            spline.Weights = new DoubleArray(new double[] { 1, 3, 1, 3, 1 });
+            doc.Model.Entities.AddItem(spline);
+            string saved = Path.Combine(mFolder, "weighted.dxf");
+            Assert.True(new talveRia.vdDXFSAVE().SaveDXF(doc, saved));
+
+            vdDocument back = NewDocument();
+            Assert.True(back.Open(saved));
+            vdPolyline read = Find<vdPolyline>(back);
+            Assert.NotNull(read);
+            Assert.Equal(new double[] { 1, 3, 1, 3, 1 }, read.Weights.ToArray());
+            Assert.Equal(spline.Length(), read.Length(), 6);
+        }
+
+        [Fact]
         public void DwgWithoutTheNativeConverterFailsAndDxfStillSaves()
         {
             vdDocument doc = NewDocument();
