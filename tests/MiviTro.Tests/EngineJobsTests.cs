@@ -171,5 +171,69 @@ namespace MiviTro.Tests
             doc.UndoHistory.Redo();
             Assert.Equal(30.0, line.EndPoint.x, 6);
         }
+
+        // The tangent-tangent-tangent circle: three circles with a right-angle corner at the
+        // first one's centre, and three lines of which the first two are parallel.
+        [Fact]
+        public void Tangent_circles_touch_the_three_picked_figures()
+        {
+            Apollonius.ApolloniusCircle[] picked =
+            {
+                new Apollonius.ApolloniusCircle(new gPoint(0, 0, 0), 1),
+                new Apollonius.ApolloniusCircle(new gPoint(10, 0, 0), 1),
+                new Apollonius.ApolloniusCircle(new gPoint(0, 10, 0), 1),
+            };
+            var circles = Apollonius.CCC(picked[0], picked[1], picked[2]);
+            Assert.True(circles.Count > 0);
+            foreach (Apollonius.ApolloniusCircle c in circles)
+                foreach (Apollonius.ApolloniusCircle p in picked)
+                {
+                    double d = c.Center.Distance2D(p.Center);
+                    Assert.True(Math.Abs(d - (c.Radius + p.Radius)) < 1e-6 || Math.Abs(d - Math.Abs(c.Radius - p.Radius)) < 1e-6, "circle at " + c.Center + " r " + c.Radius);
+                }
+
+            var lines = new[]
+            {
+                new Apollonius.ApolloniusLine(new gPoint(0, 0, 0), new gPoint(10, 0, 0)),
+                new Apollonius.ApolloniusLine(new gPoint(0, 10, 0), new gPoint(10, 10, 0)),
+                new Apollonius.ApolloniusLine(new gPoint(0, 0, 0), new gPoint(0, 10, 0)),
+            };
+            circles = Apollonius.LLL(lines[0], lines[1], lines[2]);
+            Assert.True(circles.Count > 0);
+            foreach (Apollonius.ApolloniusCircle c in circles)
+            {
+                Assert.Equal(5.0, c.Radius, 6);
+                foreach (Apollonius.ApolloniusLine l in lines)
+                    Assert.Equal(5.0, c.Center.DistanceFromLine(l.StartPoint, l.EndPoint), 6);
+            }
+        }
+
+        // Two 2:1 ellipses, the second moved by 0.5 along X and turned a quarter turn, cross at
+        // four points that lie on both.
+        [Fact]
+        public void Ellipses_turned_a_quarter_turn_cross_at_four_points()
+        {
+            gPoints pts = null;
+            int n = Globals.IntersectionEE2D(new gPoint(0, 0, 0), 2, 1, 0, new gPoint(0.5, 0, 0), 2, 1, Math.PI / 2, ref pts);
+            Assert.Equal(4, n);
+            foreach (gPoint p in pts)
+            {
+                Assert.Equal(1.0, p.x * p.x / 4 + p.y * p.y, 6);
+                Assert.Equal(1.0, (p.x - 0.5) * (p.x - 0.5) + p.y * p.y / 4, 6);
+            }
+        }
+
+        // A quarter turn about Y is a pitch of 90 degrees, with no roll or yaw.
+        [Fact]
+        public void Rotations_of_a_matrix_pitched_a_quarter_turn()
+        {
+            Matrix m = new Matrix();
+            m.RotateYMatrix(Math.PI / 2);
+            double xrot, yrot, zrot;
+            MatrixProperties.getRotationsRadians(m, out xrot, out yrot, out zrot);
+            Assert.Equal(0.0, xrot, 6);
+            Assert.Equal(Math.PI / 2, yrot, 6);
+            Assert.Equal(0.0, zrot, 6);
+        }
     }
 }
