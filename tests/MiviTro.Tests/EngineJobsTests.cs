@@ -159,6 +159,25 @@ namespace MiviTro.Tests
         }
 
         [Fact]
+        public void Gdi_render_draws_an_auto_normal_fill_of_a_non_planar_outline()
+        {
+            vdDocument doc = NewDocument();
+            vdPolyline outline = new vdPolyline(doc, new gPoints(new gPoint[] { new gPoint(0, 0, 0), new gPoint(10, 0, 0), new gPoint(10, 10, 2), new gPoint(0, 10, 0) }));
+            outline.Flag = VdConstPlineFlag.PlFlagCLOSE;
+            outline.HatchProperties = new vdHatchProperties(VdConstFill.VdFillModeSolid);
+            outline.HatchProperties.HatchMode = MiviTro.Render.vdRender.HatchingMethod.AutoNormal;
+            outline.HatchProperties.FillColor = new vdColor(Color.Red);
+            doc.Model.Entities.AddItem(outline);
+            Box box = doc.Model.Entities.GetBoundingBox(true, true);
+            using (Bitmap bmp = new Bitmap(100, 100))
+            {
+                using (Graphics g = Graphics.FromImage(bmp))
+                    doc.Model.RenderToGraphics(g, box, bmp.Width, bmp.Height);
+                Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(50, 50).ToArgb());
+            }
+        }
+
+        [Fact]
         public void Undo_and_redo_of_an_edit()
         {
             vdDocument doc = DocumentWithFigures();
