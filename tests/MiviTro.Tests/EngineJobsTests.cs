@@ -178,6 +178,32 @@ namespace MiviTro.Tests
         }
 
         [Fact]
+        public void Polar_array_over_a_full_turn_places_no_copy_on_the_original()
+        {
+            vdDocument doc = NewDocument();
+            vdLine line = new vdLine(doc, new gPoint(5, 0, 0), new gPoint(6, 0, 0));
+            doc.Model.Entities.AddItem(line);
+            Assert.True(doc.CommandAction.CmdArrayPolar(line, new gPoint(0, 0, 0), 4, 2 * Math.PI, "Yes"));
+            Assert.Equal(4, doc.Model.Entities.Count);
+            for (int i = 1; i < doc.Model.Entities.Count; i++)
+                Assert.True(((vdLine)doc.Model.Entities[i]).StartPoint.Distance3D(line.StartPoint) > 1);
+        }
+
+        [Fact]
+        public void Circle_tangent_to_a_line_a_circle_and_a_polyline_fails_cleanly()
+        {
+            vdDocument doc = NewDocument();
+            vdLine line = new vdLine(doc, new gPoint(0, 0, 0), new gPoint(10, 0, 0));
+            vdCircle circle = new vdCircle(doc, new gPoint(5, 5, 0), 1);
+            vdPolyline polyline = new vdPolyline(doc, new gPoints(new gPoint[] { new gPoint(0, 10, 0), new gPoint(10, 10, 0) }));
+            doc.Model.Entities.AddItem(line);
+            doc.Model.Entities.AddItem(circle);
+            doc.Model.Entities.AddItem(polyline);
+            Assert.False(doc.CommandAction.CmdCircle3Tan(line, circle, polyline));
+            Assert.Equal(3, doc.Model.Entities.Count);
+        }
+
+        [Fact]
         public void Undo_and_redo_of_an_edit()
         {
             vdDocument doc = DocumentWithFigures();
