@@ -208,6 +208,7 @@ namespace MiviTro.Professional.ActionUtility
                     break;
                 }
             }
+            Layout.Document.ActionUtility.SetAcceptedStringValues(null, null);
             return ret;
         }
     }
