@@ -315,6 +315,23 @@ namespace Engine.Satellites.Tests
         }
 
         [Fact]
+        public void TextStlWithSpacedCoordinatesOpensThroughTheDocument()
+        {
+            // Exporters pad the coordinates of a vertex line with several spaces.
+            string file = Path.Combine(mFolder, "part.stl");
+            File.WriteAllText(file,
+                "solid part\n facet normal 0 0 1\n  outer loop\n" +
+                "   vertex  0.0  0.0  0.0\n   vertex  4.0  0.0  0.0\n   vertex  0.0  3.0  0.0\n" +
+                "  endloop\n endfacet\nendsolid part\n");
+            vdDocument doc = NewDocument();
+            Assert.True(doc.Open(file));
+            vdPolyface mesh = Find<vdPolyface>(doc);
+            Assert.NotNull(mesh);
+            Assert.Equal(4.0, mesh.BoundingBox.Width, 6);
+            Assert.Equal(3.0, mesh.BoundingBox.Height, 6);
+        }
+
+        [Fact]
         public void VdfStreamWrittenByOpenVdfReadsBack()
         {
             vdDocument doc = NewDocument();
