@@ -1237,22 +1237,22 @@ namespace MiviTro.Professional.vdFigures
 						
 						if(in1 && in2)
 						{
-							pointSegments.AddUnique(new linesegment(pt2te, tri3.P1), tol);
+							pointSegments.AddUnique(new linesegment(pt2te, tri4.P1), tol);
 						}
 						else
 						{
 							if(in1)
 							{
 								interpt2=new gPoint();
-								if(Globals.IntersOnBoth2D(pt2te, tri3.P1, tri2.P1, tri2.P2, interpt2))
+								if(Globals.IntersOnBoth2D(pt2te, tri4.P1, tri2.P1, tri2.P2, interpt2))
 								{
 									bFound=true;
 								}
-								else if(Globals.IntersOnBoth2D(pt2te, tri3.P1, tri2.P2, tri2.P3, interpt2))
+								else if(Globals.IntersOnBoth2D(pt2te, tri4.P1, tri2.P2, tri2.P3, interpt2))
 								{
 									bFound=true;
 								}
-								else if(Globals.IntersOnBoth2D(pt2te, tri3.P1, tri2.P3, tri2.P1, interpt2))
+								else if(Globals.IntersOnBoth2D(pt2te, tri4.P1, tri2.P3, tri2.P1, interpt2))
 								{
 									bFound=true;
 								}
@@ -1264,21 +1264,21 @@ namespace MiviTro.Professional.vdFigures
 							if(in2)
 							{
 								interpt2=new gPoint();
-								if(Globals.IntersOnBoth2D(pt2te, tri3.P1, tri2.P1, tri2.P2, interpt2))
+								if(Globals.IntersOnBoth2D(pt2te, tri4.P1, tri2.P1, tri2.P2, interpt2))
 								{
 									bFound=true;
 								}
-								else if(Globals.IntersOnBoth2D(pt2te, tri3.P1, tri2.P2, tri2.P3, interpt2))
+								else if(Globals.IntersOnBoth2D(pt2te, tri4.P1, tri2.P2, tri2.P3, interpt2))
 								{
 									bFound=true;
 								}
-								else if(Globals.IntersOnBoth2D(pt2te, tri3.P1, tri2.P3, tri2.P1, interpt2))
+								else if(Globals.IntersOnBoth2D(pt2te, tri4.P1, tri2.P3, tri2.P1, interpt2))
 								{
 									bFound=true;
 								}
 								if(bFound)
 								{
-									pointSegments.AddUnique(new linesegment(tri3.P1, interpt2), tol);
+									pointSegments.AddUnique(new linesegment(tri4.P1, interpt2), tol);
 								}
 							}
 						}
@@ -1294,22 +1294,22 @@ namespace MiviTro.Professional.vdFigures
 					
 					if(in1 && in2)
 					{
-						pointSegments.AddUnique(new linesegment(pt3te, tri3.P2), tol);
+						pointSegments.AddUnique(new linesegment(pt3te, tri4.P2), tol);
 					}
 					else
 					{
 						if(in1)
 						{
 							interpt2=new gPoint();
-							if(Globals.IntersOnBoth2D(pt3te, tri3.P2, tri2.P1, tri2.P2, interpt2))
+							if(Globals.IntersOnBoth2D(pt3te, tri4.P2, tri2.P1, tri2.P2, interpt2))
 							{
 								bFound=true;
 							}
-							else if(Globals.IntersOnBoth2D(pt3te, tri3.P2, tri2.P2, tri2.P3, interpt2))
+							else if(Globals.IntersOnBoth2D(pt3te, tri4.P2, tri2.P2, tri2.P3, interpt2))
 							{
 								bFound=true;
 							}
-							else if(Globals.IntersOnBoth2D(pt3te, tri3.P2, tri2.P3, tri2.P1, interpt2))
+							else if(Globals.IntersOnBoth2D(pt3te, tri4.P2, tri2.P3, tri2.P1, interpt2))
 							{
 								bFound=true;
 							}
@@ -1321,21 +1321,21 @@ namespace MiviTro.Professional.vdFigures
 						if(in2)
 						{
 							interpt2=new gPoint();
-							if(Globals.IntersOnBoth2D(pt3te, tri3.P2, tri2.P1, tri2.P2, interpt2))
+							if(Globals.IntersOnBoth2D(pt3te, tri4.P2, tri2.P1, tri2.P2, interpt2))
 							{
 								bFound=true;
 							}
-							else if(Globals.IntersOnBoth2D(pt3te, tri3.P2, tri2.P2, tri2.P3, interpt2))
+							else if(Globals.IntersOnBoth2D(pt3te, tri4.P2, tri2.P2, tri2.P3, interpt2))
 							{
 								bFound=true;
 							}
-							else if(Globals.IntersOnBoth2D(pt3te, tri3.P2, tri2.P3, tri2.P1, interpt2))
+							else if(Globals.IntersOnBoth2D(pt3te, tri4.P2, tri2.P3, tri2.P1, interpt2))
 							{
 								bFound=true;
 							}
 							if(bFound)
 							{
-								pointSegments.AddUnique(new linesegment(tri3.P2, interpt2), tol);
+								pointSegments.AddUnique(new linesegment(tri4.P2, interpt2), tol);
 							}
 						}
 					}
