@@ -280,5 +280,34 @@ namespace MiviTro.Tests
             Assert.Equal(Math.PI / 2, yrot, 6);
             Assert.Equal(0.0, zrot, 6);
         }
+
+        [Fact]
+        public void Undo_of_rotating_an_infinity_line_restores_its_direction()
+        {
+            vdDocument doc = NewDocument();
+            vdInfinityLine xline = new vdInfinityLine(doc, vdInfinityLine.InfinityTypes.XLine, new gPoint(0, 0, 0), new Vector(1, 0, 0));
+            doc.Model.Entities.AddItem(xline);
+            Matrix rotation = new Matrix();
+            rotation.RotateZMatrix(Math.PI / 2);
+            doc.UndoHistory.StoreUndoGroup(true, "ROTATE");
+            xline.Transformby(rotation);
+            doc.UndoHistory.StoreUndoGroup(false, "ROTATE");
+            Assert.Equal(1.0, xline.Direction.y, 6);
+            doc.UndoHistory.Undo();
+            Assert.Equal(1.0, xline.Direction.x, 6);
+            Assert.Equal(0.0, xline.Direction.y, 6);
+        }
+
+        [Fact]
+        public void Inward_offset_of_a_rectangle_keeps_it_from_flipping()
+        {
+            vdDocument doc = NewDocument();
+            vdRect rect = new vdRect(doc, new gPoint(0, 0, 0), 10, 6, 0);
+            vdRect inner = (vdRect)rect.getOffsetCurve(-1)[0];
+            Assert.Equal(8.0, inner.Width, 6);
+            Assert.Equal(4.0, inner.Height, 6);
+            // An offset of four would cross the opposite long side, so no curve is left.
+            Assert.Equal(0, rect.getOffsetCurve(-4).Count);
+        }
     }
 }
