@@ -1222,8 +1222,8 @@ namespace MiviTro.Professional.vdFigures
              // Width of the whole string with spaces removed, scaled from font units to drawing
              // units by Height / Ascent and by WidthFactor. For example, a base width of 10 with
              // Ascent 5, Height 2 and WidthFactor 1 gives 10 * (2 / 5) * 1 = 4. This measures
-             // TextString, not the display string, so %%u and %%o codes count towards the width.
-             double TextHorzSpace = Style.GrTextStyle.GetBaseTextBox(TextString.Replace(" ", ""), new grTextStyleExtra()).Width * (Height / Style.GrTextStyle.Ascent) * WidthFactor;
+             // the display string, so %%u and %%o codes do not count towards the width.
+             double TextHorzSpace = Style.GrTextStyle.GetBaseTextBox(txtString.Replace(" ", ""), new grTextStyleExtra()).Width * (Height / Style.GrTextStyle.Ascent) * WidthFactor;
          
              double rOffsetAngle=0;
              double lOffsetAngle=0;
