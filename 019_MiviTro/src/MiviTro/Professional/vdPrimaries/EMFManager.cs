@@ -1385,7 +1385,9 @@ namespace MiviTro.Professional.vdPrimaries
                         if (!isinpath)
                         {
                             EMRSMALLTEXTOUTA emrsmalltextouta = (EMRSMALLTEXTOUTA)Marshal.PtrToStructure(data, typeof(EMRSMALLTEXTOUTA));
-                            if (!InRecord(dataSize, Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64(), emrsmalltextouta.nChars,
+                            long textOffset = Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64() +
+                                ((emrsmalltextouta.fOptions & TextOptions.SMALLTEXT_TYPE_WITHOUT_CLIP) == TextOptions.SMALLTEXT_TYPE_WITHOUT_CLIP ? 0 : Marshal.SizeOf(typeof(RECTL)));
+                            if (!InRecord(dataSize, textOffset, emrsmalltextouta.nChars,
                                     (emrsmalltextouta.fOptions & TextOptions.SMALLTEXT_TYPE_ANSI) == TextOptions.SMALLTEXT_TYPE_ANSI ? 1 : 2))
                                 break;
                             vdText text = new vdText();
@@ -1393,12 +1395,11 @@ namespace MiviTro.Professional.vdPrimaries
                             if ((emrsmalltextouta.fOptions & TextOptions.SMALLTEXT_TYPE_ANSI) == TextOptions.SMALLTEXT_TYPE_ANSI)
                                 text.TextString =
                                     Marshal.PtrToStringAnsi(
-                                        new IntPtr(data.ToInt64() + new IntPtr(
-                                            Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64()).ToInt64()),
+                                        new IntPtr(data.ToInt64() + textOffset),
                                         emrsmalltextouta.nChars);
                             else
                                 text.TextString = Marshal.PtrToStringUni(new IntPtr(
-                                    data.ToInt64() + new IntPtr(Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64()).ToInt64()), emrsmalltextouta.nChars);
+                                    data.ToInt64() + textOffset), emrsmalltextouta.nChars);
                             getcurrentFontStyle(hdc, text);
                             text.InsertionPoint = new gPoint(emrsmalltextouta.ptlReference.X, emrsmalltextouta.ptlReference.Y, 0);
                             text.ExtrusionVector = new MiviTro.Geometry.Vector(0, 0, -1);
