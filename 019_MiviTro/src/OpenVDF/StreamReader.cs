@@ -1089,7 +1089,10 @@ namespace OpenVDF
         {
             vdLineType linetype = linetypes.FindName(name);
             if (linetype == null)
+            {
                 linetypes.InitDefaults(linetypes.Document);
+                linetype = linetypes.FindName(name);
+            }
             if (linetype == null)
                 linetype = retdefault;
             return linetype;
