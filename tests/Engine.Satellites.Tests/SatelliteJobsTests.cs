@@ -346,5 +346,22 @@ namespace Engine.Satellites.Tests
             Assert.Equal(7.5, circle.Radius, 6);
             Assert.Equal(4.0, circle.Center.y, 6);
         }
+
+        [Fact]
+        public void VdfKeepsABackgroundPenColour()
+        {
+            vdDocument doc = NewDocument();
+            vdCircle drawn = new vdCircle(doc, new gPoint(3, 4, 0), 7.5);
+            drawn.PenColor.IsBackGround = true;
+            doc.Model.Entities.AddItem(drawn);
+            string file = Path.Combine(mFolder, "background.vdf");
+            Assert.True(doc.SaveAs(file));
+
+            vdDocument back = NewDocument();
+            Assert.True(back.Open(file));
+            vdCircle circle = Find<vdCircle>(back);
+            Assert.NotNull(circle);
+            Assert.True(circle.PenColor.IsBackGround);
+        }
     }
 }
