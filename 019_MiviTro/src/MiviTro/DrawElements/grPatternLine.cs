@@ -29,19 +29,20 @@ namespace MiviTro.DrawElements
         }
 
         /// <summary>
-        /// A line family at angle (radians) through (originX, originY), repeated every
-        /// (offsetX, offsetY), with the dashes (taken as they are, or copied when bclone).
+        /// A line family at angle (degrees when bDegrees, as the built-in patterns, the pattern file
+        /// loader and the COM wrapper pass it; else radians) through (originX, originY), repeated every
+        /// (offsetX, offsetY), with a copy of the dashes.
         /// </summary>
-        public grPatternLine(double angle, double originX, double originY, double offsetX, double offsetY, double[] dashes, bool bclone)
+        public grPatternLine(double angle, double originX, double originY, double offsetX, double offsetY, double[] dashes, bool bDegrees)
         {
-            mAngle = angle;
+            mAngle = bDegrees ? angle * Math.PI / 180.0 : angle;
             mOrigin = new gPoint(originX, originY, 0.0);
             mOffset = new gPoint(offsetX, offsetY, 0.0);
-            mDashes = new DoubleArray(dashes ?? new double[0], bclone);
+            mDashes = new DoubleArray(dashes ?? new double[0], true);
         }
 
         public grPatternLine(double angle, double originX, double originY, double offsetX, double offsetY, double[] dashes)
-            : this(angle, originX, originY, offsetX, offsetY, dashes, true)
+            : this(angle, originX, originY, offsetX, offsetY, dashes, false)
         {
         }
 
