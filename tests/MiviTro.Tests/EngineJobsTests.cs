@@ -136,6 +136,10 @@ namespace MiviTro.Tests
             vdHatchPattern second = doc.HatchPatterns.FindName("TESTB");
             Assert.NotNull(second);
             Assert.Equal(2, second.PatternLines.Count);
+            // The .pat angle is in degrees; a pattern line holds radians, as do the built-in patterns.
+            Assert.Equal(Math.PI / 4, second.PatternLines[0].Angle, 6);
+            doc.HatchPatterns.AddDefaults();
+            Assert.Equal(Math.PI / 4, doc.HatchPatterns.FindName("ANSI31").PatternLines[0].Angle, 6);
         }
 
         [Fact]
