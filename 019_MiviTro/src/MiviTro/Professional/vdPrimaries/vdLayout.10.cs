@@ -63,9 +63,9 @@ namespace MiviTro.Professional.vdPrimaries
             /// </summary>
             public int CompareTo(Select3dStack other)
             {
-                // Both depths are converted to int before subtracting. The sign of the result
-                // gives the order, for example depth 3 against depth 7 gives -4.
-                return (int)this.depth - (int)other.depth;
+                // The unsigned depths are compared directly. The sign of the result gives the
+                // order, for example depth 3 against depth 7 gives a negative value.
+                return this.depth.CompareTo(other.depth);
             }
         }
 
