@@ -461,9 +461,9 @@ namespace MiviTro.Professional.vdPrimaries
             }
             // Doubles each spacing until it is at least 2 pixels, so snapping never locks to a
             // lattice finer than the screen can show.
-            while (dx / ActiveActionRender.PixelSize < 2.0)
+            while (dx > 0.0 && dx / ActiveActionRender.PixelSize < 2.0)
                 dx = dx * 2;
-            while (dy / ActiveActionRender.PixelSize < 2.0)
+            while (dy > 0.0 && dy / ActiveActionRender.PixelSize < 2.0)
                 dy = dy * 2;
             if (dx / ActiveActionRender.PixelSize < 2.0 || dy / ActiveActionRender.PixelSize < 2.0)
                 return new gPoint(_OldMousePos);
