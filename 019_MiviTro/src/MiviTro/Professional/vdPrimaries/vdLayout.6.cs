@@ -552,7 +552,7 @@ namespace MiviTro.Professional.vdPrimaries
             }
             // A small box marks the origin only when the gizmo is actually drawn there; its half
             // size is 1.5 times the axis width.
-            if (showOnOrigin && drawATOrigin)
+            if (showOnOrigin && !drawATOrigin)
             {
                 matr = new Matrix();
                 bx = new Box();
