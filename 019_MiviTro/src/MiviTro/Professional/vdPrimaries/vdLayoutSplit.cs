@@ -885,6 +885,8 @@ namespace MiviTro.Professional.vdPrimaries
 				{
 					mViewPorts.Lock = true;
 				}
+				else
+					mViewPorts = new vdEntities();
 				this.InitializeFields();
 			}
 			else return false;
