@@ -211,6 +211,8 @@ namespace MiviTro.Professional.vdPrimaries
         {
             base.Serialize(serializer);
 
+            serializer.Serialize(mEntities, "DrawEntities");
+
             foreach (vdXProperty xprop in mProxyProperties)
             {
                 serializer.Serialize(xprop.PropValue, xprop.Name);
