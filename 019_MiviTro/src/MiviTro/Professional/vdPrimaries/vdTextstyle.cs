@@ -705,13 +705,15 @@ namespace MiviTro.Professional.vdPrimaries
             this.CodePage = from.CodePage;
             if (from.mBackGroundMask != null)
             {
+                if (this.mBackGroundMask == null)
+                    this.mBackGroundMask = new BkMask();
                 this.BackGroundMask = from.BackGroundMask;
                 this.BackGroundMaskOffset = from.BackGroundMaskOffset;
                 // These two CopyFrom calls go through the color getters, which return null until
                 // this style has its own BkMask. The BackGroundMask assignment above creates the
                 // mask only when the flag's value actually changes, because equal values return
-                // early. If the source mask's flag is false and this style has no mask, the color
-                // getter still returns null here.
+                // early. The mask is therefore created at the start of this block, so the color
+                // getters never return null here.
                 this.BackGroundMaskColor.CopyFrom(from.BackGroundMaskColor);
                 this.BackgroundMaskBorder = from.BackgroundMaskBorder;
                 this.BackGroundMaskBorderColor.CopyFrom(from.BackGroundMaskBorderColor);
