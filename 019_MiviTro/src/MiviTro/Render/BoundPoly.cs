@@ -33,10 +33,19 @@ namespace MiviTro.Render
 			int cnt = entities.Count;
 
 			// The explode and break steps are wrapped in one undo group.
+			bool prevShowHatches = document.GlobalRenderProperties.ShowHatches;
 			document.UndoHistory.StoreUndoGroup(true);
-			document.GlobalRenderProperties.ShowHatches = false;
-			vdArray<vdCurve> breakcurves = Break(Explode(origin, document.ActiveActionRender, entities, IgnoreHatchedEntities, out boundingbox, document.MeterProgress, CancelActionKey, Flat2d, UseAllPassedEntities), document.MeterProgress, CancelActionKey);
-			document.UndoHistory.StoreUndoGroup(false);
+			vdArray<vdCurve> breakcurves;
+			try
+			{
+				document.GlobalRenderProperties.ShowHatches = false;
+				breakcurves = Break(Explode(origin, document.ActiveActionRender, entities, IgnoreHatchedEntities, out boundingbox, document.MeterProgress, CancelActionKey, Flat2d, UseAllPassedEntities), document.MeterProgress, CancelActionKey);
+			}
+			finally
+			{
+				document.GlobalRenderProperties.ShowHatches = prevShowHatches;
+				document.UndoHistory.StoreUndoGroup(false);
+			}
 			return breakcurves;
 		}
 
@@ -245,8 +254,8 @@ namespace MiviTro.Render
 		static double FixDouble(double dbl, double equality)
 		{
 			// Rounds to the nearest multiple of equality; with equality 0.01, 1.2349 becomes 1.23.
-			// The value is cast to int, so dbl/equality must stay within int range.
-			return (equality*((int)Math.Round(dbl/equality)));
+			// The quotient is rounded as a double, so large coordinates do not overflow.
+			return (equality*Math.Round(dbl/equality));
 		}
 
 		static MiviTro.Geometry.gPoint FixPoint(MiviTro.Geometry.gPoint pt, double equality)
@@ -597,6 +606,27 @@ namespace MiviTro.Render
 			base.PenStyleChanged(previousPen);
 		}
 
+		void AddArc(vdArc arc)
+		{
+			mBounds.AddBox(arc.BoundingBox);
+			// Arcs whose end parameter exceeds a quarter turn are split at the mid angle into
+			// two arcs, so each piece spans less and the walk compares shorter pieces.
+			if (arc.getEndParam() > 1.5707963267948)
+			{
+				// FixAngle keeps the sweep positive when the arc crosses zero; for start 350°
+				// and end 30° the sweep is 40°, so the split angle is 10°.
+				double ang = (arc.StartAngle + Globals.FixAngle(arc.EndAngle - arc.StartAngle) / 2.0);
+				vdArc a1 = arc.Clone(null) as vdArc;
+				vdArc a2 = arc.Clone(null) as vdArc;
+				a1.EndAngle = ang;
+				a2.StartAngle = ang;
+				mEntities.AddItem(new CurvePath(a1, mFlat2d));
+				mEntities.AddItem(new CurvePath(a2, mFlat2d));
+			}
+			else
+				mEntities.AddItem(new CurvePath(arc, mFlat2d));
+		}
+
 		void AddFigure(vdCurve fig)
 		{
             if (fig == null)
@@ -650,23 +680,7 @@ namespace MiviTro.Render
 				}
 				arc.Center.z = 0.0;
 				arc.Update();
-				mBounds.AddBox(fignew.BoundingBox);
-				// Arcs whose end parameter exceeds a quarter turn are split at the mid angle into
-				// two arcs, so each piece spans less and the walk compares shorter pieces.
-				if (arc.getEndParam() > 1.5707963267948)
-				{
-					// FixAngle keeps the sweep positive when the arc crosses zero; for start 350°
-					// and end 30° the sweep is 40°, so the split angle is 10°.
-					double ang = (arc.StartAngle + Globals.FixAngle(arc.EndAngle - arc.StartAngle) / 2.0);
-					vdArc a1 = arc.Clone(null) as vdArc;
-					vdArc a2 = arc.Clone(null) as vdArc;
-					a1.EndAngle = ang;
-					a2.StartAngle = ang;
-					mEntities.AddItem(new CurvePath(a1, mFlat2d));
-					mEntities.AddItem(new CurvePath(a2, mFlat2d));
-				}
-				else
-					mEntities.AddItem(new CurvePath(fignew, mFlat2d));
+				AddArc(arc);
 			}
 			else if (fignew is vdCircle)
 			{
@@ -710,16 +724,17 @@ namespace MiviTro.Render
 
 				elipse.Center.z = 0.0;
 				elipse.Update();
-				// An ellipse with equal axes is handled as an arc and goes back through AddFigure.
+				// An ellipse with equal axes is handled as an arc, already in world coordinates at z = 0;
+				// its angles run from the major axis, so the major angle is added.
 				if (Globals.AreEqual(elipse.MajorLength, elipse.MinorLength, Globals.DefaultLinearEquality))
 				{
 					vdArc arc = new vdArc();
 					arc.MatchProperties(elipse, null);
 					arc.Radius = elipse.MajorLength;
-					arc.StartAngle = elipse.StartAngle;
-					arc.EndAngle = elipse.EndAngle;
+					arc.StartAngle = elipse.StartAngle + elipse.MajorAngle;
+					arc.EndAngle = elipse.EndAngle + elipse.MajorAngle;
 					arc.Center = elipse.Center;
-					AddFigure(arc);
+					AddArc(arc);
 				}
 				else
 				{
