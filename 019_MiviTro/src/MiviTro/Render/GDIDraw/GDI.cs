@@ -352,9 +352,9 @@ namespace MiviTro.Render.GDIDraw
 						}
 						else
 						{
-							data[pf+0]^=tb;
-							data[pf+1]^=tg;
-							data[pf+2]^=tr;
+							data[pf+0]=(byte)(data[pf+0]*alpha/255);
+							data[pf+1]=(byte)(data[pf+1]*alpha/255);
+							data[pf+2]=(byte)(data[pf+2]*alpha/255);
 							data[pf+3]=alpha;
 						}
 					}
