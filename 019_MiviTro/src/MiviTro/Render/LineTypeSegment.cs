@@ -306,6 +306,8 @@ namespace MiviTro.Render
 		/// <returns>True if they are equal, false otherwise</returns>
 		public static bool operator ==(LineTypeSegment obj1, LineTypeSegment obj2)
 		{
+			if (ReferenceEquals(obj1, null) || ReferenceEquals(obj2, null))
+				return ReferenceEquals(obj1, obj2);
 			return (obj1.mflag == obj2.mflag &&
 				obj1.mdashLen == obj2.mdashLen &&
 				obj1.mshapenumber == obj2.mshapenumber &&
@@ -336,7 +338,7 @@ namespace MiviTro.Render
             return string.Format("{0},{1},{2},{3},{4},{5},{6},{7},{8}",
                 mflag.ToString(), mdashLen.ToString(Activator.GetNumberFormat()), mshapenumber.ToString(),
                 mshapeOffsetX.ToString(Activator.GetNumberFormat()), mshapeOffsetY.ToString(Activator.GetNumberFormat()), mshapeScale.ToString(Activator.GetNumberFormat()), mshapeRotation.ToString(Activator.GetNumberFormat()),
-                mshapeText, (ShapeStyle != null ? ShapeStyle.OwnerStyleName : ""));
+                mshapeText, (ShapeStyle != null ? ShapeStyle.OwnerStyleName : shapefontfilename));
         }
 
 		/// <summary>
