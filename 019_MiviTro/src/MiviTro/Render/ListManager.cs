@@ -261,6 +261,7 @@ namespace MiviTro.Render
             OpenGLImports.glDisableClientState(OpenGLImports.Arrays.GL_EDGE_FLAG_ARRAY);
             // After the pop restores GL state, shader flags 1 and 2 are resynced from the real GL
             // lighting and texture state.
+            if (drawbuffer.bufid != 0) OpenGLImports.Extension.glBindBufferARB(OpenGLImports.Extension.BufferDataType.GL_ARRAY_BUFFER_ARB, 0);
             OpenGLImports.glPopAttrib();
             OpenGLImports.GLShaders.LightShades.SetCustomFlag(1, OpenGLImports.glIsEnabled(OpenGLImports.GLCap.GL_LIGHTING) == 1);
             OpenGLImports.GLShaders.LightShades.SetCustomFlag(2, OpenGLImports.glIsEnabled(OpenGLImports.GLCap.GL_TEXTURE_2D) == 1);
@@ -301,6 +302,7 @@ namespace MiviTro.Render
                 OpenGLImports.Extension.glBufferDataARB(OpenGLImports.Extension.BufferDataType.GL_ARRAY_BUFFER_ARB, colorsize+edgesize, IntPtr.Zero, type);
                 OpenGLImports.Extension.glBufferSubDataARB(OpenGLImports.Extension.BufferDataType.GL_ARRAY_BUFFER_ARB, 0, colorsize, drawbuffer.pointer(-1));
                 OpenGLImports.Extension.glBufferSubDataARB(OpenGLImports.Extension.BufferDataType.GL_ARRAY_BUFFER_ARB, colorsize, edgesize, drawbuffer.EdgesPtr);
+                OpenGLImports.Extension.glBindBufferARB(OpenGLImports.Extension.BufferDataType.GL_ARRAY_BUFFER_ARB, 0);
                 // The first vertex colour, at indexes 4 to 7, is kept as the buffer colour for
                 // replays that do not use per-vertex colour.
                 drawbuffer.color = new double[] { drawbuffer[4], drawbuffer[5], drawbuffer[6], drawbuffer[7] };
