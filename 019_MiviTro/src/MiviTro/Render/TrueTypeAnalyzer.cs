@@ -158,7 +158,8 @@ namespace MiviTro.Render
 				using (Graphics graphics = Graphics.FromImage(bitmap)) 
 				{
 					IntPtr hdc = graphics.GetHdc();
-					GDIDraw.GDI.SelectObject(hdc, font.ToHfont());
+					IntPtr hfont = font.ToHfont();
+					IntPtr oldFont = GDIDraw.GDI.SelectObject(hdc, hfont);
 
 					try 
 					{
@@ -170,6 +171,8 @@ namespace MiviTro.Render
 					}
 					catch { }
 
+					GDIDraw.GDI.SelectObject(hdc, oldFont);
+					GDIDraw.GDI.DeleteObject(hfont);
 					// GetHdc must be paired with ReleaseHdc before the Graphics is disposed.
 					graphics.ReleaseHdc(hdc);
 				}
@@ -584,7 +587,7 @@ namespace MiviTro.Render
 					xmin=c._xMin;
 					xmax=c._xMax;
 					ymin=c._yMin;
-					ymax=c._xMax;
+					ymax=c._yMax;
 					horiz_adv_x=c._gmCellIncX;
 					vert_adv_y=c._gmCellIncY;
 					// A space gets a single-point placeholder, which FIllShapes empties.
