@@ -275,6 +275,7 @@ namespace MiviTro.Render
             for (int i = 0; i < nranges; i++)
                 outlines.lpRanges[i].read(reader);
             position = reader.BaseStream.Position;
+            long indexStart = position;
 
             nshape = 0;
             nchars = 0;
@@ -299,7 +300,7 @@ namespace MiviTro.Render
 
 
             outlines.charInf = new SHAPESTRUCT[nchars];
-            reader.BaseStream.Seek(position, SeekOrigin.Begin);
+            reader.BaseStream.Seek(indexStart, SeekOrigin.Begin);
 
             nshape = 0;
             nchars = 0;
@@ -1084,6 +1085,13 @@ namespace MiviTro.Render
                                         shapeNumber = shapestruct.lpszSpecBytes[bytelen + 1];
                                         inclen = 1;
                                     }
+                                    else
+                                    {
+                                        // An extended big font reference is 7,0, a two-byte number,
+                                        // then x, y, width and height bytes, which are passed over.
+                                        shapeNumber = (UInt16)((shapestruct.lpszSpecBytes[bytelen + 2] << 8) | shapestruct.lpszSpecBytes[bytelen + 3]);
+                                        inclen = 7;
+                                    }
                                 }
                                 else
                                 {
@@ -1564,13 +1572,15 @@ namespace MiviTro.Render
                 {
                     mBigTTf = null;
                     mBigFileName = "";
-                    mOwnerStyle.SHXBigFontFile = "";
+                    if (mOwnerStyle != null)
+                        mOwnerStyle.SHXBigFontFile = "";
                 }
                 else
                 {
                     this.Clear();
                     this.mShxFileName = "";
-                    mOwnerStyle.FontFile = "";
+                    if (mOwnerStyle != null)
+                        mOwnerStyle.FontFile = "";
                 }
             }
         }
