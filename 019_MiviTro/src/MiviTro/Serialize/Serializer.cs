@@ -306,7 +306,7 @@ namespace MiviTro.Serialize
         /// </summary>
         ~Serializer()
         {
-             Dispose();
+             base.Dispose();
         }
 
     }
