@@ -804,9 +804,9 @@ namespace MiviTro.SolidModel
 
                     if (this.hasColors)
                     {
-                        pf.Colors.SetAt(Math.Abs(tr.i1) - 1, Color.FromArgb((int)tr.c1r, (int)tr.c1g, (int)tr.c1b));
-                        pf.Colors.SetAt(Math.Abs(tr.i2) - 1, Color.FromArgb((int)tr.c2r, (int)tr.c2g, (int)tr.c2b));
-                        pf.Colors.SetAt(Math.Abs(tr.i3) - 1, Color.FromArgb((int)tr.c3r, (int)tr.c3g, (int)tr.c3b));
+                        pf.Colors.SetAt(Math.Abs(tr1) - 1, Color.FromArgb((int)tr.c1r, (int)tr.c1g, (int)tr.c1b));
+                        pf.Colors.SetAt(Math.Abs(tr2) - 1, Color.FromArgb((int)tr.c2r, (int)tr.c2g, (int)tr.c2b));
+                        pf.Colors.SetAt(Math.Abs(tr3) - 1, Color.FromArgb((int)tr.c3r, (int)tr.c3g, (int)tr.c3b));
                     }
                     if (this.hasTexCoords)
                     { 
@@ -1071,10 +1071,12 @@ namespace MiviTro.SolidModel
                 if (progress != null)
                     progress.Progress();
 
+                if (z + npseudoprecision > l)
+                    npseudoprecision = l - z;
                 gPoint point = p0 + (gPoint)(direction * z);
 
                 vdArray<gPoints> parray = this.GetSlicedPolygons(point, direction, null, equality);
-                foreach (gPoints p in parray)
+                foreach (gPoints p in parray ?? new vdArray<gPoints>())
                 {
                     double areacalc = p.Area();
                     vol = Math.Abs(areacalc) * npseudoprecision;
