@@ -20,7 +20,7 @@ namespace MiviTro.WinMessages
 
         const string KERNEL32DLL = "kernel32";
         const int RTLD_NOW = 2;
-        const int RTLD_GLOBAL = 0x00008;
+        const int RTLD_GLOBAL = 0x00100;
 
         #endregion
 
@@ -33,6 +33,9 @@ namespace MiviTro.WinMessages
         [DllImport("libdl", EntryPoint = "dlerror", CharSet = CharSet.Ansi)]
         [return: MarshalAs(UnmanagedType.LPStr)]
         static extern string dlerror();
+
+        [DllImport("libdl", EntryPoint = "dlerror")]
+        static extern IntPtr dlerrorPtr();
 
         #endregion
 
@@ -109,7 +112,7 @@ namespace MiviTro.WinMessages
         public static extern bool FreeLibrary(IntPtr hModule);
 
 
-        [DllImport(KERNEL32DLL, EntryPoint = "CopyMemory")]
+        [DllImport(KERNEL32DLL, EntryPoint = "RtlMoveMemory")]
         private static extern void CopyMemory(IntPtr dest, IntPtr src, uint count);
 
         [DllImport(KERNEL32DLL, EntryPoint = "RtlCopyMemory")]
@@ -325,14 +328,14 @@ namespace MiviTro.WinMessages
                         // dlerror reports only the latest failure and clears it when read; calling
                         // it here discards a leftover message so the one printed below belongs to
                         // this dlopen.
-                        dlerror();// clear any error befour executing the next command
+                        dlerrorPtr();// clear any error befour executing the next command
                         Console.WriteLine("Try Loading {0}..... ", filename);
                         // RTLD_NOW resolves every symbol at load time, so missing dependencies
                         // fail here and not on first call; RTLD_GLOBAL makes the symbols visible
                         // to libraries loaded later.
                         libraryHandle = dlopen(filename, RTLD_NOW | RTLD_GLOBAL);
                         if (libraryHandle == IntPtr.Zero)
-                            Console.WriteLine("Load {0} [error:]  {1}", filename, dlerror());
+                            Console.WriteLine("Load {0} [error:]  {1}", filename, Marshal.PtrToStringAnsi(dlerrorPtr()));
 
                     }
                 }
