@@ -637,9 +637,9 @@ namespace MiviTro.WinMessages
             private bool PreFilterMessage_ClearMessageQue(ref Message m)
             {
 
-                if ((m.Msg >= msgMin) && (m.Msg <= msgMax))
+                if ((m.Msg >= msgMin) && (m.Msg <= msgMax) && (WindowHandle == IntPtr.Zero || m.HWnd == WindowHandle))
                 {
-                    // Returning true removes every message inside the inclusive range.
+                    // Returning true removes every message of the window inside the inclusive range.
                     return true;
                 }
 
