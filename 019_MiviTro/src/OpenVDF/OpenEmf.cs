@@ -1012,15 +1012,15 @@ namespace OpenVDF
                             int x = record[0];
                             int y = record[1];
                             int radius = record[2];
-                            double startangle = record[3];
-                            double endangle = record[4];
+                            double startangle = BitConverter.ToSingle(BitConverter.GetBytes(record[3]), 0);
+                            double endangle = startangle + BitConverter.ToSingle(BitConverter.GetBytes(record[4]), 0);
 
                             vdArc fig = new vdArc(doc);
 
                             fig.Center = new gPoint(x, y, 0);
                             fig.Radius = radius;
-                            fig.StartAngle = startangle;
-                            fig.EndAngle = endangle;
+                            fig.StartAngle = -Math.Max(startangle, endangle) * Math.PI / 180;
+                            fig.EndAngle = -Math.Min(startangle, endangle) * Math.PI / 180;
 
                             updateCurrentPen(hdc, fig);
                             AddFigure(fig, recordType, IDCount);
@@ -1248,12 +1248,8 @@ namespace OpenVDF
                             EMRSELECTCLIPPATH sel = (EMRSELECTCLIPPATH)Marshal.PtrToStructure(data, typeof(EMRSELECTCLIPPATH));
                             if (sel.iMode == CombineRgn.RGN_COPY)
                             {
-                                // With RGN_COPY, the clip path is replaced only when a clip path
-                                // already exists. If plHatch_clip is null, it stays null.
-                                if (plHatch_clip != null)
-                                {
-                                    plHatch_clip = plHatch.Clone(doc) as vdPolyhatch;
-                                }
+                                // With RGN_COPY, the clip path is replaced by the current path.
+                                plHatch_clip = plHatch.Clone(doc) as vdPolyhatch;
                             }
                             else
                             {
@@ -1430,15 +1426,15 @@ namespace OpenVDF
                                 w.Write((Int16)0x4D42);
                                 // This writes a file header that turns the record's bitmap info
                                 // and bits into a standalone BMP stream. The file size is 14
-                                // header bytes plus the record data after its first 72 bytes.
-                                w.Write((Int32)(14 + dataSize - 72));
+                                // header bytes plus the record data from the bitmap info onward.
+                                w.Write((Int32)(14 + dataSize - (offBmiSrc - 8)));
                                 w.Write((Int16)0);
                                 w.Write((Int16)0);
                                 // The pixel-data offset counts from the start of the file. It is
                                 // the file size minus the bits, so the bits are taken to be the
                                 // last cbBitsSrc bytes of the record.
-                                w.Write((Int32)(14 + dataSize - cbBitsSrc - 72));
-                                w.Write(arr, 72, dataSize - 72);
+                                w.Write((Int32)(14 + dataSize - cbBitsSrc - (offBmiSrc - 8)));
+                                w.Write(arr, offBmiSrc - 8, dataSize - (offBmiSrc - 8));
                                 w.Flush();
                                 w.Seek(0, SeekOrigin.Begin);
                                 vdImageDef im = new vdImageDef(doc, doc.Images.getUniqueTableName("emf_"));
@@ -1661,16 +1657,20 @@ namespace OpenVDF
                         {
                             if (!Fits(dataSize, 0, 1, Marshal.SizeOf(typeof(EMRSMALLTEXTOUTA)))) break;
                             EMRSMALLTEXTOUTA sel = (EMRSMALLTEXTOUTA)Marshal.PtrToStructure(data, typeof(EMRSMALLTEXTOUTA));
-                            // The characters follow the fixed fields, at the offset of cString.
+                            // The characters follow the fixed fields, at the offset of cString,
+                            // after a clip rectangle unless the without-clip flag is set.
                             // Their width is 1 byte when the ANSI flag is set and 2 bytes
                             // otherwise.
-                            if (!Fits(dataSize, Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64(), sel.nChars,
+                            long textOff = Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64();
+                            if ((sel.fOptions & TextOptions.SMALLTEXT_TYPE_WITHOUT_CLIP) != TextOptions.SMALLTEXT_TYPE_WITHOUT_CLIP)
+                                textOff += Marshal.SizeOf(typeof(RECTL));
+                            if (!Fits(dataSize, textOff, sel.nChars,
                                 (sel.fOptions & TextOptions.SMALLTEXT_TYPE_ANSI) == TextOptions.SMALLTEXT_TYPE_ANSI ? 1 : 2)) break;
 
                             vdText text = new vdText(doc);
                             if ((sel.fOptions & TextOptions.SMALLTEXT_TYPE_ANSI) == TextOptions.SMALLTEXT_TYPE_ANSI)
-                                text.TextString = Marshal.PtrToStringAnsi(new IntPtr(data.ToInt64() + (int)Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64()), sel.nChars);
-                            else text.TextString = Marshal.PtrToStringUni(new IntPtr(data.ToInt64() + (int)Marshal.OffsetOf(typeof(EMRSMALLTEXTOUTA), "cString").ToInt64()), sel.nChars);
+                                text.TextString = Marshal.PtrToStringAnsi(new IntPtr(data.ToInt64() + textOff), sel.nChars);
+                            else text.TextString = Marshal.PtrToStringUni(new IntPtr(data.ToInt64() + textOff), sel.nChars);
                             getcurrentFontStyle(hdc, text);
                             text.InsertionPoint = new gPoint(sel.ptlReference.X, sel.ptlReference.Y, 0);
                             text.ExtrusionVector = new MiviTro.Geometry.Vector(0, 0, -1);
