@@ -83,7 +83,7 @@ namespace RenderFormats
          double gScale = 40 / units;
          // The origin offset is worked out in plotter units, so the translation that follows moves
          // the lower left of the view to the plotter origin.
-         double viewx = gScale * (ViewCenter.x - width / 2);
+         double viewx = gScale * (ViewCenter.x - width * units / 2);
          double viewy = gScale * (ViewCenter.y - ViewSize / 2);
          // The matrix is rebuilt from identity on every call, so nothing from an earlier paper
          // setup carries over.
@@ -346,11 +346,13 @@ namespace RenderFormats
                   // Section clipping works in world coordinates. The points are moved to world
                   // space, clipped, and then brought back to object space before the current
                   // matrix is applied.
+                  gPoints wpts = new gPoints();
+                  wpts.AddRange(points);
                   if (mEcs2WorldMatrix != null)
                   {
-                     mEcs2WorldMatrix.Transform(points);
+                     mEcs2WorldMatrix.Transform(wpts);
                   }
-                  vdArray<gPoints> ptss = new vdArray<gPoints>(new gPoints[] { points });
+                  vdArray<gPoints> ptss = new vdArray<gPoints>(new gPoints[] { wpts });
                   SectionClips.CLipPoints(ptss);
                   // When the clip removes every piece, the polyline is not drawn at all.
                   if (ptss.Count == 0)
