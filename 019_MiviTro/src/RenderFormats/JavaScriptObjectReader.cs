@@ -2708,15 +2708,19 @@ namespace RenderFormats
 
                 MiviTro.Professional.vdObjects.vdDocument.OpenFlagsEnum oldopenmode = document.Openflags;
                 document.Openflags = MiviTro.Professional.vdObjects.vdDocument.OpenFlagsEnum.RecoverAll;
-                for (int i = 0; i < tempData.Length; i++)
-                    rval |= parseScriptLine(tempData[i], i);
+                try
+                {
+                    for (int i = 0; i < tempData.Length; i++)
+                        rval |= parseScriptLine(tempData[i], i);
 
 
-                tempData = null;
-
-
-                document.Openflags = oldopenmode;
-                document.UndoHistory.StoreUndoGroup(false);
+                    tempData = null;
+                }
+                finally
+                {
+                    document.Openflags = oldopenmode;
+                    document.UndoHistory.StoreUndoGroup(false);
+                }
 
                 return rval;
 
