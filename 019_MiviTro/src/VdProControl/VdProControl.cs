@@ -2045,6 +2045,7 @@ namespace VdProControl
             {
                 int effectRef1i = (int)effectRef1;
                 mEventsExtra.VDDragEnterEx(obj1, num1, num2, num3, ref effectRef1i, ref numRef1);
+                effectRef1 = (IxveVo.VdDropEffect)effectRef1i;
                 this.GetEventParamValue(5, ref numRef1);
                 return;
             }
@@ -2071,6 +2072,7 @@ namespace VdProControl
             {
                 int o = (int)effectRef1;
                 mEventsExtra.VDDragOverEx(obj1, num1, num2, num3, ref o, ref numRef1);
+                effectRef1 = (IxveVo.VdDropEffect)o;
                 this.GetEventParamValue(5, ref numRef1);
                 return;
             }
