@@ -989,7 +989,8 @@ namespace ixvoTo
 						List<IfcRepresentationItem> lists_ir = new List<GeometryGym.Ifc.IfcRepresentationItem>();
 						lists_ir.Add(itemtomap);
 
-						savestyles.Add(val, new ifcstyleprops(m_ifcdb, lay, PenStyle, lists_ir));
+						if (!savestyles.ContainsKey(val))
+							savestyles.Add(val, new ifcstyleprops(m_ifcdb, lay, PenStyle, lists_ir));
 
                     }
                 }
