@@ -329,7 +329,7 @@ namespace ixvoTo
                 address.Region = ifcbuilding.BuildingAddress.Region;
                 address.Town = ifcbuilding.BuildingAddress.Town;
 
-                site.Address = address;
+                building.Address = address;
             }
 
             foreach (GeometryGym.Ifc.IfcBuildingStorey ifcbuildingstorey in ifcbuilding.Extract<GeometryGym.Ifc.IfcBuildingStorey>())
