@@ -66,18 +66,18 @@ namespace ixvoTo
             serializer.Serialize(mTrueNorth, "TrueNorth");
             serializer.Serialize(PropertiesGroup, "PropertiesGroup");
             serializer.Serialize(mitems, "mitems");
-            // Site and the full list are both written. On loading, the active site can therefore
-            // be added again after the list has been restored.
+            // Site and the full list are both written. On loading, the active site is only added
+            // when no list has been restored.
             serializer.Serialize(Site, "Site");
 
         }
         public override bool DeSerialize(DeSerializer deserializer, string fieldname, object value)
         {
             if (base.DeSerialize(deserializer, fieldname, value)) return true;
-            // A single "Site" field is appended to the site list, while a "mitems" field replaces
-            // the whole list. Field order in the file decides which one wins.
-            if (fieldname == "Site")  mitems.Add((ixvoToSite)value);
-            else if (fieldname == "mitems")  mitems = (ixvoToSites)value;
+            // A single "Site" field is appended to the site list unless a "mitems" field has
+            // already replaced the whole list.
+            if (fieldname == "Site") { if (!mSitesLoaded) mitems.Add((ixvoToSite)value); }
+            else if (fieldname == "mitems") { mitems = (ixvoToSites)value; mSitesLoaded = true; }
             else if (fieldname == "Name")  mName = (string)value;
             else if (fieldname == "IFCGlobalId") mGlobalId = (string)value;
             else if (fieldname == "LongName")  LongName = (string)value;
@@ -228,6 +228,7 @@ namespace ixvoTo
 
 
         ixvoToSites mitems = new ixvoToSites();
+        bool mSitesLoaded = false;
 
         /// <summary>
         /// Specifies the active site.
