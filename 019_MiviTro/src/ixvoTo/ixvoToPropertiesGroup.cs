@@ -206,13 +206,13 @@ namespace ixvoTo
             // labels.
             if (!t.IsValueType || value is string)
                 return new IfcLabel(value.ToString());
-            if (t == typeof(double))
-                return new IfcReal((double)value);
-            else if (t == typeof(int) || t == typeof(uint) ||
-                t == typeof(float) || t == typeof(byte) ||
+            if (t == typeof(double) || t == typeof(float))
+                return new IfcReal(Convert.ToDouble(value));
+            else if (t == typeof(int) || (t == typeof(uint) && (uint)value <= int.MaxValue) ||
+                t == typeof(byte) ||
                 t == typeof(short) || t == typeof(ushort))
                 return new IfcInteger(int.Parse(value.ToString()));
-            else if (t == typeof(Int64) || t == typeof(UInt64))
+            else if (t == typeof(Int64) || t == typeof(UInt64) || t == typeof(uint))
                 return new IfcLabel(value.ToString());
             else if (t == typeof(bool))
                 return new IfcBoolean((bool)value);
