@@ -3,6 +3,7 @@ using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Runtime.InteropServices;
+using System.Globalization;
 
 using MiviTro.Serialize;
 using MiviTro.Professional.Constants;
@@ -96,7 +97,7 @@ namespace ixvoTo
         #endregion
         public override string ToString()
         {
-            return string.Format("{0},{1},{2}", UnitType.ToString(), BaseUnitName, UnitScale.ToString()); 
+            return string.Format("{0},{1},{2}", UnitType.ToString(), BaseUnitName, UnitScale.ToString(CultureInfo.InvariantCulture)); 
         }
 	    /// <summary>
 	    /// Reads the "type,name,scale" text made by ToString; missing parts leave their fields as
@@ -112,7 +113,7 @@ namespace ixvoTo
             if (ss.Length >= 2)
                 mBaseUnitName = ss[1];
             if (ss.Length >=3)
-                double.TryParse(ss[2], out mUnitScale);
+                double.TryParse(ss[2], NumberStyles.Float, CultureInfo.InvariantCulture, out mUnitScale);
 	    }
 
         public string ToString(Serializer serializer)
