@@ -25,6 +25,9 @@ namespace ixvoTo
                 return false;
             // Only the index key changes here. The object's own Name and its place in the list
             // stay as they were.
+            T existing;
+            if (this.mdictionary.TryGetValue(newName, out existing) && !object.ReferenceEquals(existing, obj))
+                return false;
             this.mdictionary.Remove(iobj.Name);
             this.mdictionary.Add(newName, obj);
             return true;
