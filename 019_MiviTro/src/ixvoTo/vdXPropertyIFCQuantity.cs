@@ -47,7 +47,8 @@ namespace ixvoTo
             // 2.500 shows as "2.5" and 3.000 as "3".
             string frm = string.Format("0.{0}", new string('0', (int)Owner.lunits.Precision));
             string ret = Value.ToString(frm, MiviTro.Serialize.Activator.GetNumberFormat());
-            ret = ret.TrimEnd('0').TrimEnd('.');
+            if ((int)Owner.lunits.Precision > 0)
+                ret = ret.TrimEnd('0').TrimEnd('.');
             if ((Owner.UnitType == UnitTypeEnum.LENGTHUNIT) || (Owner.UnitType == UnitTypeEnum.AREAUNIT) || (Owner.UnitType == UnitTypeEnum.VOLUMEUNIT))
             {
                 // The scale is compared exactly, so only these stored factors get a name; any
