@@ -671,16 +671,16 @@ namespace talveRia
                         // The index moves forward with each coordinate. Group 40 is then tested on
                         // the same index, which is the last coordinate read.
                         i++;
-                        if (Records[i].CodeStr == 10) pt.x = double.Parse(Records[i].ValueStr, NumberStyles.Any);
+                        if (Records[i].CodeStr == 10) pt.x = double.Parse(Records[i].ValueStr, NumberStyles.Any, CultureInfo.InvariantCulture);
                         i++;
-                        if (Records[i].CodeStr == 20) pt.y = double.Parse(Records[i].ValueStr, NumberStyles.Any);
+                        if (Records[i].CodeStr == 20) pt.y = double.Parse(Records[i].ValueStr, NumberStyles.Any, CultureInfo.InvariantCulture);
                         points.Add(pt);
                     }
                 }
 
                 if (Records[i].CodeStr == 40)
                 {
-                    blocktransformList.AddItem(double.Parse(Records[i].ValueStr, NumberStyles.Any));
+                    blocktransformList.AddItem(double.Parse(Records[i].ValueStr, NumberStyles.Any, CultureInfo.InvariantCulture));
                 }
 
             }
