@@ -1128,13 +1128,6 @@ namespace talveRia
             AddRecord(0, "SEQEND");
             AddRecord(5, new vdHandle(MainDoc.CreateNewHandle()).ToStringValue());
             AddRecord(8, StringToDXF(ValidateTableName12(polyf.Layer.Name)));
-            FixAddXproperties(entity);
-            AddURLTool(entity);
-
-            if (entity.Label != "" || !entity.PenWidth.Equals(0))
-            {
-                AddVDEXTRAPARAM(entity, owner, add67);
-            }
         }
     }
 }
