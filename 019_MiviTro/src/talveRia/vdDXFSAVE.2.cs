@@ -495,8 +495,10 @@ public partial class vdDXFSAVE
                 isaddedheader = true;
             }
 
+            // A dimension keeps no horizontal justification value of its own; its text is
+            // drawn centred, which is DIMJUST 0.
             AddRecord(1070, "280");
-            AddRecord(1070, mydim.TextHorRotation.GetHashCode().ToString());
+            AddRecord(1070, "0");
         }
 
         if (mydim.HasOverwritevalue(vdDimension.DimOverWrite.TextVerJust))
@@ -892,24 +894,42 @@ public partial class vdDXFSAVE
         }
 
         // Linetype overrides are written only for target versions 2007 and later, and lineweights
-        // only for 2000 and later. Neither branch opens the header, so each one writes records
-        // only inside a header that an earlier override has already opened.
+        // only for 2000 and later. Each written override opens the header if no earlier override
+        // has opened it.
         if (version >= 2007)
         {
             if (mydim.HasOverwritevalueEx(vdDimension.DimOverWriteEx.DimLineLineType))
             {
+                if (!isaddedheader)
+                {
+                    adddimovewriteheader();
+                    isaddedheader = true;
+                }
+
                 AddRecord(1070, "345");
                 AddRecord(1005, mydim.DimLineLineType.Handle.ToStringValue());
             }
 
             if (mydim.HasOverwritevalueEx(vdDimension.DimOverWriteEx.ExtLineLineType1))
             {
+                if (!isaddedheader)
+                {
+                    adddimovewriteheader();
+                    isaddedheader = true;
+                }
+
                 AddRecord(1070, "346");
                 AddRecord(1005, mydim.ExtLineLineType1.Handle.ToStringValue());
             }
 
             if (mydim.HasOverwritevalueEx(vdDimension.DimOverWriteEx.ExtLineLineType2))
             {
+                if (!isaddedheader)
+                {
+                    adddimovewriteheader();
+                    isaddedheader = true;
+                }
+
                 AddRecord(1070, "347");
                 AddRecord(1005, mydim.ExtLineLineType2.Handle.ToStringValue());
             }
@@ -928,6 +948,12 @@ public partial class vdDXFSAVE
 
                 if (mydim.DimLineLineWeight != VdConstLineWeight.LW_BYBLOCK)
                 {
+                    if (!isaddedheader)
+                    {
+                        adddimovewriteheader();
+                        isaddedheader = true;
+                    }
+
                     AddRecord(1070, "371");
                     AddRecord(1070, lw.ToString());
                 }
@@ -941,6 +967,12 @@ public partial class vdDXFSAVE
 
                 if (mydim.ExtLineLineWeight != VdConstLineWeight.LW_BYBLOCK)
                 {
+                    if (!isaddedheader)
+                    {
+                        adddimovewriteheader();
+                        isaddedheader = true;
+                    }
+
                     AddRecord(1070, "372");
                     AddRecord(1070, lw.ToString());
                 }
