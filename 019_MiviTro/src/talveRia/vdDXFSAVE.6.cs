@@ -279,11 +279,11 @@ namespace talveRia
                 AddRecord(30, insertionPoint.z);
             }
 			AddRecord(40,txt.Height);
-            // The entity's own ValueString is overwritten here, so its line breaks stay replaced
-            // by spaces after the export.
-            txt.ValueString = txt.ValueString.Replace("\r\n", " ");
-            txt.ValueString = txt.ValueString.Replace("\n", " ");
-			AddRecord(1,StringToDXF(txt.ValueString));
+            // Line breaks in the value are replaced by spaces in the written copy only; the
+            // entity's own ValueString is left as it is.
+            string value = txt.ValueString.Replace("\r\n", " ");
+            value = value.Replace("\n", " ");
+			AddRecord(1,StringToDXF(value));
 			double rotation=txt.Rotation*180/(Math.PI);
 			if (!Globals.AreEqual(rotation,0,equality))
 			{
@@ -597,8 +597,8 @@ namespace talveRia
 			prompt=prompt.Replace("\r\n", "\\P");
 			prompt=prompt.Replace("\n","\\P");
 			prompt=prompt.Replace("\\N","\\P");
-			// Text is split into 255-character pieces. The first piece goes in group 1 and the
-			// rest go in group 3 records. For example, a length of 600 gives 255 + 255 + 90. A
+			// Text is split into 255-character pieces. The earlier pieces go in group 3 records
+			// and the last piece goes in group 1. For example, a length of 600 gives 255 + 255 + 90. A
 			// length of 255 fits in one group 1.
 			if (prompt.Length<256)
 			{
@@ -608,16 +608,14 @@ namespace talveRia
 			{
 				int length=prompt.Length;
 				int current=0;
-				string str=prompt.Substring(0,255);
-				AddRecord(1,str);
-				current+=str.Length;
-				while (current<length)
+				string str;
+				while (length-current>255)
 				{
-					int mylength=Math.Min(255,length-current);
-					str=prompt.Substring(current,mylength);
+					str=prompt.Substring(current,255);
 					AddRecord(3,str);
 					current+=str.Length;
 				}
+				AddRecord(1,prompt.Substring(current));
 			}
 
 			AddRecord(7, StringToDXF(ValidateTableName(txt.Style.Name)));
@@ -644,7 +642,7 @@ namespace talveRia
 			{
 				// Group 90 is 3 when the mask uses the background colour, 1 when a mask colour is
 				// set, and 0 when there is no mask.
-				if (txt.BackGroundMaskColor != null && txt.BackGroundMaskColor.IsBackGround)
+				if (txt.BackGroundMask && txt.BackGroundMaskColor != null && txt.BackGroundMaskColor.IsBackGround)
 				{
 					AddRecord(90,3D);
 				}
