@@ -313,9 +313,9 @@ namespace talveRia
             if (generalhandle != owner & add67) AddRecord(67, "1");
 
             AddRecord(8, Fix31CharLimit(StringToDXF(ValidateTableName12(entity.Layer.Name))));
-            // There is no null check on LineType here, unlike addcommonproperties12.
-            if (!entity.LineType.IsByLayer())
-                AddRecord(6, entity.LineType.Name);
+            if (entity.LineType != null)
+                if (!entity.LineType.IsByLayer())
+                    AddRecord(6, entity.LineType.Name);
 
             if (hatch != null)
             {
