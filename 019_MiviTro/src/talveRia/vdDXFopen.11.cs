@@ -189,10 +189,10 @@ namespace talveRia
                                         var mImageDef = MainDoc.Images.Add(ConvertString(keeptype.ValueStr));
 
 
-                                        // This branch does not add the handle record to mRecords,
-                                        // unlike the group branch, so image dictionaries keep
-                                        // fewer raw records.
+                                        // The handle record is added to mRecords, as in the
+                                        // group branch.
                                         ReadCurrentRecord();
+                                        mDictionary.mRecords.AddItem(new DxfRecord(keeptype));
 
                                         if ((keeptype.CodeStr == 350))
                                         {
@@ -284,7 +284,7 @@ namespace talveRia
                             {
                                 // Keys are built in the current entity order, so index i of
                                 // mSortTable matches the entity at real position i.
-                                mSortTable.AddItem(item.Handle.ToStringValue());
+                                mSortTable.AddItem(string.Format("{0,16}", item.Handle.ToStringValue()));
                             }
                             mLayout.Entities.MakeIndexDictionary();
                         }
