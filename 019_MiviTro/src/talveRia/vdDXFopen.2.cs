@@ -525,7 +525,7 @@ namespace talveRia
                         viewmode = (int.Parse(record.ValueStr, NumberStyles.Any) & 1) == 1;
                         break;
                     case 281:
-                        int rendermode = int.Parse(record.ValueStr, NumberStyles.Any);
+                        shademode = int.Parse(record.ValueStr, NumberStyles.Any);
                         break;
                     case 1001:
                         do
