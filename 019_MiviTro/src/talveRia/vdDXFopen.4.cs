@@ -779,7 +779,7 @@ namespace talveRia
                     }
                     this.ReadCurrentRecord();
                     if (rec.CodeStr == 0) return true; //the file is not complete but we can go on
-                } while (rec.ValueStr != "}");
+                } while (rec.ValueStr != "}" && rec.CodeStr != 1001);
             }
             else
             {
