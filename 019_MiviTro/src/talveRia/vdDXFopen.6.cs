@@ -51,6 +51,7 @@ namespace talveRia
             bool lockedPosition = false;
             bool embeddedObject = false;
             bool lockedRead = false;
+            bool tagRead = false;
             string subclassName = "";
             DxfRecord currentRecord = CurrentRecord;
             do
@@ -65,6 +66,7 @@ namespace talveRia
                             break;
                         case 2:
                             tagString = ConvertString(currentRecord.ValueStr);
+                            tagRead = true;
                             break;
                         case 3:
                             text.TextString = ConvertString(currentRecord.ValueStr);
@@ -245,7 +247,7 @@ namespace talveRia
                             text.ExtrusionVector.z = ReadDouble(currentRecord.ValueStr, Activator.GetNumberFormat());
                             break;
                         case 280:
-                            if (!embeddedObject && !lockedRead)
+                            if (!embeddedObject && !lockedRead && tagRead)
                             {
                                 if (subclassName == "AcDbAttributeDefinition")
                                 {
@@ -255,8 +257,9 @@ namespace talveRia
                                 {
                                     lockedPosition = (int.Parse(currentRecord.ValueStr, NumberStyles.Any) == 1);
                                 }
-                                // Only the first group 280 outside an embedded object is taken as
-                                // the locked-position flag. Any later 280 in the same entity is
+                                // Only the first group 280 after the tag and outside an embedded
+                                // object is taken as the locked-position flag; the 280 before the
+                                // tag is the version number. Any later 280 in the same entity is
                                 // ignored, so keep lockedRead set even when the subclass matches
                                 // neither name.
                                 lockedRead = true;
