@@ -390,7 +390,7 @@ namespace talveRia
                                     {
                                         // Only the first code 1 group after the handle gets the
                                         // new value.
-                                        line = new DxfRecord(line.CodeStr, object_find.mAttributeNewValue);
+                                        line = new DxfRecord(line.CodeStr, StringToDXF(object_find.mAttributeNewValue));
                                         AttributesChanged += 1;
                                         break;
                                     }
