@@ -2247,11 +2247,14 @@ namespace vdRay
                 fout.Write(s);
                 fout.Flush();
                 string Line = fin.ReadLine();
+                int skipped = 0;
                 while (Line != null)
                 {
-                    // Every line containing #declare is dropped anywhere in the file, not only in
-                    // the header. The new block written above takes their place.
-                    if (!Line.Contains("#declare"))
+                    // Only the leading header lines, as many as the block written above, are
+                    // dropped. The new block takes their place.
+                    if (skipped < declares.Length)
+                        skipped++;
+                    else
                         fout.WriteLine(Line);
                     Line = fin.ReadLine();
                 }
@@ -3095,7 +3098,7 @@ namespace vdRay
                     System.Windows.Forms.Application.DoEvents();
                     sp = DateTime.Now - currTime;
                 }
-                 while (sp.Milliseconds < frameDelay || mPlayMode == PlayMode.Pause);
+                 while (sp.TotalMilliseconds < frameDelay || mPlayMode == PlayMode.Pause);
                 if (this.Visible)
                 {
                     try
