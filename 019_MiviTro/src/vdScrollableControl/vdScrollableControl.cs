@@ -382,10 +382,9 @@ namespace vdScrollableControl
 				if((layoutname!=null)&&(layoutname!="")&&(temp!="model"))
 				{
 					this.BaseControl.ActiveDocument.LayOuts.Add(layoutname).Deleted=false;
-					// The new layout sits after the model tab, so its tab index equals the layout
-					// count.
-					this.TabLayouts.SelectedIndex=this.BaseControl.ActiveDocument.LayOuts.Count;
 					ReFillTabs();
+					// The new layout's tab is found by name; selecting it activates that layout.
+					this.TabLayouts.SelectedTab=this.TabLayouts.TabPages[layoutname];
 				}
 			}
 			else if(e.ClickedItem.Name=="toolStripDeleteLayout")
@@ -455,6 +454,7 @@ namespace vdScrollableControl
 				this.BaseControl.ActiveDocument.CommandAction.Prompt("New layout Name:");
 				string layoutname=this.BaseControl.ActiveDocument.ActionUtility.getUserString();
 				this.BaseControl.ActiveDocument.CommandAction.Prompt(null);
+				if(layoutname==null) return;
                 string temp = layoutname;
                 if (layoutname != null) temp = layoutname.ToLower(System.Globalization.CultureInfo.InvariantCulture);
 				if(temp=="model") 
@@ -462,7 +462,7 @@ namespace vdScrollableControl
 					MessageBox.Show(this,GlobalizedDictionary.Dictionary["Cannot Rename Layout with this name."],"Error",MessageBoxButtons.OK,MessageBoxIcon.Error);
 					return;
 				}
-				// A null name would throw here before the empty check is reached.
+				// A blank name is refused.
 				if(temp.Trim()=="")
 				{
 					MessageBox.Show(this,GlobalizedDictionary.Dictionary["The name of the layout cannot be empty."],"Error",MessageBoxButtons.OK,MessageBoxIcon.Error);
