@@ -1297,8 +1297,8 @@ namespace vdxFcnv {
         if (SUMaterialCreate(ref material) != SUResult.SU_ERROR_NONE) return IntPtr.Zero;
         
         string sname = string.Format("Material_{0}", penstyle.Id.ToString());
-        // The name goes to the native side as the UTF-8 bytes of the .NET string.
-        if (SUMaterialSetName(material, System.Text.Encoding.UTF8.GetBytes(sname)) != SUResult.SU_ERROR_NONE)
+        // The name goes to the native side as the zero-terminated UTF-8 bytes of the .NET string.
+        if (SUMaterialSetName(material, System.Text.Encoding.UTF8.GetBytes(sname + "\0")) != SUResult.SU_ERROR_NONE)
         {
           SUMaterialRelease(ref material);
           return material;
