@@ -1344,8 +1344,7 @@ namespace vdxFcnv
 
 
                 // Each glyph is drawn under a matrix that accumulates the advances. The matrix is
-                // pushed here but popped only inside the shi != null branch, so a missing glyph
-                // leaves its push in place.
+                // pushed here and popped in both branches, so a missing glyph leaves no push behind.
                 PushMatrix(m);
                 ShapeInfo shi = style.getShapeInfo(ch, null);
 
@@ -1377,6 +1376,10 @@ namespace vdxFcnv
 
                     m.TranslateMatrix(shi.advance_x, shi.advance_y, 0);
                 }
+                else
+                {
+                    PopMatrix();
+                }
             }
         }
 
@@ -1399,7 +1402,7 @@ namespace vdxFcnv
             {
                 var p1 = points[i];
                 var p2 = points[i + 1];
-                if (p1.Distance3D(p2) * mUnitScale < 0.001)
+                if (p1.Distance3D(p2) < 0.001)
                 {
                     closecurve(edges);
                 }
