@@ -651,8 +651,8 @@ namespace vdxFcnv
         /// The length argument is the capacity of the char array, and the last argument receives
         /// the count actually copied.
         /// </summary>
-        [DllImport(DLLNAME, CallingConvention = CallingConvention.Cdecl)]
-        public static extern SUResult SUStringGetUTF16(IntPtr string_ref, IntPtr char_array_length,[MarshalAs(UnmanagedType.LPArray)] char[] out_char_array, ref IntPtr out_number_of_chars_copied);
+        [DllImport(DLLNAME, CallingConvention = CallingConvention.Cdecl, CharSet = CharSet.Unicode)]
+        public static extern SUResult SUStringGetUTF16(IntPtr string_ref, IntPtr char_array_length,[MarshalAs(UnmanagedType.LPArray), Out] char[] out_char_array, ref IntPtr out_number_of_chars_copied);
 
         [DllImport(DLLNAME, CallingConvention = CallingConvention.Cdecl)]
         public static extern SUResult SUStringCreate(ref IntPtr out_string_ref);
