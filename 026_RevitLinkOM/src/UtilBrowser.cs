@@ -350,6 +350,9 @@ public static Element GetProjectInfoElem(Document doc)
 public static void BuildSchemaObjects(Document doc)
 {
 
+    schema = Schema.ListSchemas().FirstOrDefault(s => s.SchemaName == "ElectricalOMSchema");
+    if (schema != null) return;
+
     Transaction trans = new Transaction(doc, "tCreateAndStore");
     trans.Start();
 
@@ -400,8 +403,8 @@ public static void BuildSchemaObjects(Document doc)
 /// </summary>
 public static void StoreDataInElement(Element equ, XElement data)
 {
-    // The schema is built with a new GUID on every first use in a session, so earlier sessions'
-    // entities are stored under a different schema.
+    // On first use in a session, a schema already loaded under the same name is reused, so
+    // entities stored earlier can be found; otherwise a new one is built.
     if (schema == null)
     {
         BuildSchemaObjects(equ.Document); // build it if not done yet
