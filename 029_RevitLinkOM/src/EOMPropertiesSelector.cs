@@ -512,7 +512,7 @@ namespace RevitLinkOM
             if (M == null || M == "None")
             {
                 comboBoxMethod.SelectedItem = null;
-                comboBoxMethod.Items.Clear();
+                if (W == null || W == "None") comboBoxMethod.Items.Clear();
             }
             else
             {
