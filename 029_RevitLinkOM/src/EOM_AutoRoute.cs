@@ -92,6 +92,7 @@ namespace RevitLinkOM
                     {
                         //is the connector owner an electrical system? trying to avoid parent system
                         ElectricalSystem electricSys = c.Owner as ElectricalSystem;
+                        if (electricSys == null) continue;
 
                         foreach (Element elem in electricSys.Elements)
                         {
@@ -138,6 +139,7 @@ namespace RevitLinkOM
                         MessageBox.Show(element.Name + " --> " + c.Owner.Name);
 
                         ElectricalSystem electricSys = c.Owner as ElectricalSystem;
+                        if (electricSys == null) continue;
                         // The map runs equipment to system to members, so the equipment also
                         // appears under its own system.
                         parentChild.Add(element.Id, electricSys);
