@@ -1196,9 +1196,10 @@ namespace RevitLinkOM
           {
             _init_txt = _init_txt + " [" + _revit.LoadName + "|" + _revit.LoadClassifications + "]";
           }
-          // The result is discarded, so the only effect is that a missing browser document or a
-          // non-numeric version stops export here with an exception.
-          int.Parse(EOMRevitBrowserWFC.EOMRevitBrowserWF.doc.Application.Application.VersionNumber);
+          // The result is discarded, so the only effect is that a non-numeric version stops
+          // export here with an exception. A missing browser document skips the check.
+          if (EOMRevitBrowserWFC.EOMRevitBrowserWF.doc != null)
+            int.Parse(EOMRevitBrowserWFC.EOMRevitBrowserWF.doc.Application.Application.VersionNumber);
           string parameter5 = GetParameter(_revit as Element, "EOM_ATS", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
           if (parameter5 != null)
           {
