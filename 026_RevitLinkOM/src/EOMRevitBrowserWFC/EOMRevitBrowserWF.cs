@@ -1325,8 +1325,8 @@ namespace EOMRevitBrowserWFC
 
         /// <summary>
         /// Copies one detailed node and then skips the circuit layer, adding the circuit's children
-        /// directly under the copy. Below the roots, a circuit child that is not a panel
-        /// contributes only its first grandchild. Everything beneath a root circuit is kept.
+        /// directly under the copy. Below the roots, a circuit that feeds no panel contributes
+        /// only its first child. Everything beneath a root circuit is kept.
         /// </summary>
         void Simplify_to_eom(TreeNode from, TreeNode to, bool panel = true)
         {
@@ -1347,13 +1347,17 @@ namespace EOMRevitBrowserWFC
                 bool panel0 = true;
                 if (to != null && f.GetType() == typeof(elementOM))
                 {
-                    panel0 = (f as elementOM)._isPanel;
+                    panel0 = false;
+                    foreach (TreeNode c in f.Nodes)
+                    {
+                        if (c is elementOM && (c as elementOM)._isPanel) panel0 = true;
+                    }
                 }
                 foreach (TreeNode f2 in f.Nodes)
                 {
                     Simplify_to_eom(f2, new_tn, panel0);
-                    // For a circuit whose child is not a panel, one load is enough to stand for
-                    // the whole circuit in the simplified view.
+                    // For a circuit that feeds no panel, one load is enough to stand for the
+                    // whole circuit in the simplified view.
                     if (panel0 == false) break;
                 }
             }
