@@ -1345,12 +1345,14 @@ namespace EOMRevitBrowserWFC
 
             foreach (TreeNode fn in from.Nodes)
             {
-                // At the top level every child is treated as a panel. Below that, a child not
-                // flagged _isPanel gives only its first grandchild, so a circuit node shows a
-                // single load instead of all of them.
+                // At the top level every child is treated as a panel. Below that, a circuit
+                // with no child flagged _isPanel gives only its first child, so a circuit node
+                // shows a single load instead of all of them.
                 bool to_panel = true;
                 if(to != null && fn.GetType() == typeof(RevitLinkOM.elementOM)) {
-                    to_panel = (fn as RevitLinkOM.elementOM)._isPanel;
+                    to_panel = false;
+                    foreach (TreeNode c in fn.Nodes)
+                        if (c is RevitLinkOM.elementOM && (c as RevitLinkOM.elementOM)._isPanel) to_panel = true;
                 }
 
                 {
