@@ -59,6 +59,29 @@ namespace EOMRevitBrowserWFC.Tests
         }
 
         [Fact]
+        public void SimplifiedTree_KeepsASubBoardOnACircuitThatAlsoFeedsALoad()
+        {
+            using (var m = new Model())
+            {
+                using (var t = new Transaction(m.Doc, "sub-board"))
+                {
+                    t.Start();
+                    // One of DB1's circuits feeds a luminaire and a board SB1, which sorts after the luminaire.
+                    var sb1 = m.Doc.Create.NewFamilyInstance(new XYZ(60, 10, 0), m.Db1.Symbol, m.Level, Autodesk.Revit.DB.Structure.StructuralType.NonStructural);
+                    sb1.get_Parameter(BuiltInParameter.RBS_ELEC_PANEL_NAME).Set("SB1");
+                    var light = m.Doc.Create.NewFamilyInstance(new XYZ(55, 10, 9), m.Lights[0].Symbol, m.Level, Autodesk.Revit.DB.Structure.StructuralType.NonStructural);
+                    Autodesk.Revit.DB.Electrical.ElectricalSystem.Create(m.Doc, new List<ElementId> { light.Id, sb1.Id }, Autodesk.Revit.DB.Electrical.ElectricalSystemType.PowerCircuit).SelectPanel(m.Db1);
+                    t.Commit();
+                }
+                var wf = Refreshed(m);
+                Func<TreeNodeCollection, bool> hasSb1 = null;
+                hasSb1 = nodes => nodes.Cast<TreeNode>().Any(n => n.Text == "SB1" || hasSb1(n.Nodes));
+                Assert.True(hasSb1(Model.Field<TreeView>(wf, "tv").Nodes), "detailed tree");
+                Assert.True(hasSb1(Model.Field<TreeView>(wf, "tv_eom").Nodes), "simplified tree");
+            }
+        }
+
+        [Fact]
         public void ExportSelected_WritesTheBoardAndItsCircuitsToTheLinkFile()
         {
             using (var m = new Model())
