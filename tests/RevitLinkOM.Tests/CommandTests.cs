@@ -352,6 +352,59 @@ namespace RevitLinkOM.Tests
             }
         }
 
+        [Fact]
+        public void FamilyDefaults_OffersTheMethodsOfARowWithACableAndNoMethod()
+        {
+            using (var m = new Model())
+            {
+                var files = new[]
+                {
+                    Resource("cables.xml", new XElement("Cables", new XElement("Cable",
+                        new XAttribute("ID", "2"), new XAttribute("Description", "Twin and earth"), new XAttribute("Core", "M"),
+                        new XAttribute("Phase", "1"), new XAttribute("Element", "Cu"), new XAttribute("Standard", "BS"),
+                        new XAttribute("Insultation", "PVC"), new XAttribute("Armour", "No"), new XAttribute("DC", "False"), new XAttribute("Flexible_Cable", "False"),
+                        new XElement("Methods", new XElement("Method", new XAttribute("ID", "12"))),
+                        new XElement("Categories", new XElement("Category", new XAttribute("ID", "1"))),
+                        new XElement("CPCtypes", new XElement("CPCtype", new XAttribute("ID", "7")))))),
+                    Resource("methods.xml", new XElement("Methods", new XElement("Method", new XAttribute("ID", "12"), new XAttribute("Phase", "1"),
+                        new XAttribute("Reference", "C"), new XAttribute("Category", "1"), new XAttribute("Description", "Clipped direct"), new XAttribute("No", "20")))),
+                    Resource("cpctypes.xml", new XElement("CPCTypes", new XElement("CPCType", new XAttribute("ID", "7"),
+                        new XAttribute("Description", "Integral conductor"), new XAttribute("Note", "The CPC will be the earthing conductor of the cable")))),
+                };
+                Exception failed = null;
+                try
+                {
+                    using (new MessageBoxes(f =>
+                    {
+                        if (!(f is RevitLinkOM.Forms.EOMFamilyDefautlsForm form)) return;
+                        try
+                        {
+                            // The luminaires' row gets the BS cable, is left and picked again, then the user picks its method.
+                            var finals = Model.Field<List<EOMPropertiesSelector>>(form, "selectors")[0];
+                            var row = finals.dg.Rows.Cast<DataGridViewRow>().Single(r => (string)r.Tag == "Downlight (LED 20W)_1");
+                            finals.dg.ClearSelection();
+                            row.Selected = true;
+                            Model.Field<ComboBox>(finals, "comboBoxStandard").SelectedItem = "BS";
+                            finals.dg.ClearSelection();
+                            row.Selected = true;
+                            Model.Field<ComboBox>(finals, "comboBoxMethod").SelectedIndex = 0;
+                        }
+                        catch (Exception ex) { failed = ex; }
+                        form.Close();
+                    }))
+                    {
+                        Assert.Equal(Result.Succeeded, Run(new EOMFamilyDefaults(), m));
+                    }
+                }
+                finally { foreach (var f in files) File.Delete(f); }
+                if (failed != null) throw new Exception("in the dialog", failed);
+
+                var location = App.selectedProfile.Elements("Location").Single(l => (string)l.Attribute("FC") == "True" && (string)l.Attribute("Phase") == "1");
+                var luminaires = location.Elements("Revit").Single();
+                Assert.Equal("12", (string)luminaires.Attribute("M_ID"));
+            }
+        }
+
         /// <summary>A 100 x 50 tray from DB1 to the luminaires, with the lighting circuit's cable and wiring path along it.</summary>
         static CableTray TrayWithLightingCircuit(Model m, string makeup = "1x3C x 2.5")
         {
