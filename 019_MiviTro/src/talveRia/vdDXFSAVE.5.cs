@@ -575,10 +575,6 @@ namespace talveRia
             AddRecord(100, "AcDbEntity");
             AddRecord(8, layer);
 
-            this.Addxproperties(entity);
-
-            AddURLTool(entity);
-
             if (polyline.HatchProperties != null)
                 if (polyline.HatchProperties.FillMode != VdConstFill.VdFillModeNone || entity.Label != "" || entity.PenWidth != 0) AddVDEXTRAPARAM(entity, owner, add67);
         }
@@ -641,10 +637,6 @@ namespace talveRia
 
             if (!entity.LineType.IsByLayer())
                 AddRecord(6, GetLineTypeName(entity.LineType));
-
-            this.Addxproperties(entity);
-
-            AddURLTool(entity);
 
             if (polyline.HatchProperties != null)
                 if (polyline.HatchProperties.FillMode != VdConstFill.VdFillModeNone || entity.Label != "" || entity.PenWidth != 0) AddVDEXTRAPARAM(entity, owner, add67);
