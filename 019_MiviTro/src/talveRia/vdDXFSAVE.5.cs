@@ -644,7 +644,7 @@ namespace talveRia
 
         /// <summary>
         /// Writes an MLINE entity. It returns with nothing written if the entity is not a
-        /// multiline, has no vertices, or has no style.
+        /// multiline, has fewer than two vertices, or has no style.
         /// </summary>
         void AddMultiline(vdFigure entity, string owner, bool add67)
         {
@@ -653,7 +653,7 @@ namespace talveRia
             if (polyline == null)
                 return;
 
-            if (polyline.VertexList.Count == 0)
+            if (polyline.VertexList.Count < 2)
                 return;
             
             vdMultilineStyle style = polyline.MultilineStyle;
@@ -702,7 +702,6 @@ namespace talveRia
                 }
                 else
                 {
-                    // Needs at least two sample points. With a single point this reads index -1.
                     var nextPoint = pts[segCount - 1];
                     vMitter = new Vector(pt, nextPoint) * -1;
                 }
