@@ -105,13 +105,13 @@ namespace talveRia
 		private void AddMultiline(vdFigure entity, string owner, bool add67)
 		{
 			vdMultiline Ent = entity as vdMultiline;
-			// An MLINE is written only when the entity, at least one vertex and a style all exist.
+			// An MLINE is written only when the entity, at least two vertices and a style all exist.
 			// Otherwise nothing is written.
 			if (Ent == null)
 			{
 				return;
 			}
-			if (Ent.VertexList.Count == 0)
+			if (Ent.VertexList.Count < 2)
 			{
 				return;
 			}
