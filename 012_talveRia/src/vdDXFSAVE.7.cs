@@ -652,11 +652,11 @@ namespace talveRia
 				AddRecord(30, ip.z);
 			}
 			AddRecord(40, Ent.Height);
-            // Line breaks are turned into spaces on the entity itself, so the value stays changed
-            // after saving.
-            Ent.ValueString = Ent.ValueString.Replace("\r\n", " ");
-            Ent.ValueString = Ent.ValueString.Replace("\n", " ");
-			AddRecord(1, StringToDXF(Ent.ValueString));
+            // Line breaks are turned into spaces in the written copy only; the entity's own
+            // value is left as it is.
+            string value = Ent.ValueString.Replace("\r\n", " ");
+            value = value.Replace("\n", " ");
+			AddRecord(1, StringToDXF(value));
 			double ang = Ent.Rotation * 180.0 / System.Math.PI;
 			if (!Globals.AreEqual(ang, 0, equality))
 			{
