@@ -116,24 +116,21 @@ namespace talveRia
             }
             else
             {
-                // Text of 256 characters or more is split into 255-character pieces. The first
-                // piece goes in group 1 and the rest in group 3. For example, 600 characters gives
-                // 255 in group 1, then 255 and 90 in group 3.
+                // Text of 256 characters or more is split into 255-character pieces. The earlier
+                // pieces go in group 3 and the last in group 1. For example, 600 characters gives
+                // 255 and 255 in group 3, then 90 in group 1.
                 int ii = Len;
                 int count = 0;
-                string subStr = text.Substring(0, 255);
-                AddRecord(1, subStr);
-                count += subStr.Length;
+                string subStr;
 
-                while (count < ii)
+                while (ii - count > 255)
                 {
-                    int count1 = Math.Min(255, ii - count);
-
-                    subStr = text.Substring(count, count1);
+                    subStr = text.Substring(count, 255);
                     AddRecord(3, subStr);
 
                     count += subStr.Length;
                 }
+                AddRecord(1, text.Substring(count));
             }
 
 
@@ -167,7 +164,7 @@ namespace talveRia
 
                 // Flag 3 means the mask uses the background color. Flag 1 means a plain mask and 0
                 // means no mask.
-                if (en.BackGroundMaskColor != null && en.BackGroundMaskColor.IsBackGround)
+                if (en.BackGroundMask && en.BackGroundMaskColor != null && en.BackGroundMaskColor.IsBackGround)
                 { AddRecord(90, 3); }
                 else if (en.BackGroundMask)
                     AddRecord(90, 1);
