@@ -720,13 +720,14 @@ namespace talveRia
             AddRecord(40, txt.Height);
             vdTextstyle ts = this.MainDoc.TextStyles.FindName(txt.Style.Name);
             // When the text style is underlined, the R12 underline code %%u is prepended to the
-            // text. The StartsWith check keeps repeated exports from stacking the prefix. This
-            // changes the figure's own TextString, not just the output.
+            // written text, unless the text already starts with it. The figure's own TextString
+            // is left as it is.
+            string textString = txt.TextString;
             if (ts != null)
                 if (ts.Extra.IsUnderLine)
-                    if (!txt.TextString.StartsWith("%%u"))
-                        txt.TextString = "%%u" + txt.TextString;
-            AddRecord(1, StringToDXF(txt.TextString));
+                    if (!textString.StartsWith("%%u"))
+                        textString = "%%u" + textString;
+            AddRecord(1, StringToDXF(textString));
             double rotation = txt.Rotation * 180 / 3.1415926535898;
             if (!Globals.AreEqual(rotation,0.0,equality))
             {
