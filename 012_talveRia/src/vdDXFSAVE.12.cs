@@ -410,19 +410,19 @@ namespace talveRia
            
             AddRecord(40, m_text.Height);
             vdTextstyle ts = MainDoc.TextStyles.FindName(m_text.Style.Name);
+            string textString = m_text.TextString;
             if (ts != null)
             {
                 if (ts.Extra.IsUnderLine)
                 {
-                    // Underline comes from the text style, so the text string is prefixed with the
-                    // underline control code. This changes the entity's own TextString, not just
-                    // the written record, and the StartsWith check keeps repeated saves from
-                    // adding a second prefix.
-                    if (!m_text.TextString.StartsWith("%%u"))
-                        m_text.TextString = "%%u" + m_text.TextString;
+                    // Underline comes from the text style, so the written text is prefixed with
+                    // the underline control code, unless it already starts with it. The entity's
+                    // own TextString is left as it is.
+                    if (!textString.StartsWith("%%u"))
+                        textString = "%%u" + textString;
                 }
             }
-            AddRecord(1, StringToDXF(m_text.TextString));
+            AddRecord(1, StringToDXF(textString));
             double rot = m_text.Rotation * 180 / Math.PI;
             if (!Globals.AreEqual(rot, 0.0, equality))
                 AddRecord(50, rot);
