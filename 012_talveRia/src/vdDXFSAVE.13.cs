@@ -117,14 +117,6 @@ namespace talveRia
          AddRecord(0, "SEQEND");
          AddRecord(5, new vdHandle(MainDoc.CreateNewHandle()).ToStringValue());
          AddRecord(8, StringToDXF(ValidateTableName12(polyface.Layer.Name)));
-
-         FixAddXproperties(entity);
-         AddURLTool(entity);
-
-         if (entity.Label != "" || !entity.PenWidth.Equals(0.0))
-         {
-             AddVDEXTRAPARAM(entity, owner, add67);
-         }
      }
      #endregion
 
