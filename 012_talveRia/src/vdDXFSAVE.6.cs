@@ -748,9 +748,6 @@ namespace talveRia
             this.AddRecord(100, "AcDbEntity");
             this.AddRecord(8, strLayerName);
 
-            this.Addxproperties(entity);
-            this.AddURLTool(entity);
-
             if (sPoly.HatchProperties != null)
             {
                 if (sPoly.HatchProperties.FillMode != VdConstFill.VdFillModeNone || entity.Label != "" || entity.PenWidth != 0.0)
