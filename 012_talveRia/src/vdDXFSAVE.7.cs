@@ -87,8 +87,6 @@ namespace talveRia
 			{
 				AddRecord(6, GetLineTypeName(entity.LineType));
 			}
-			Addxproperties(entity);
-			AddURLTool(entity);
 			// The extra parameters are written only when there is a fill, a label or a non-zero
 			// pen width.
 			if (Ent.HatchProperties != null)
