@@ -148,9 +148,10 @@ namespace talveRia
                         string lname = ValidateTableName(layer.Name);
                         string lxname = fileName + "|" + lname;
                         AddRecord(2, StringToDXF(lxname));
-                        // Dictionary.Add throws when two referenced drawings share a file name and
-                        // a layer name, because both produce the same "file|layer" key.
-                        xRefLayers.Add(lxname, handle);
+                        // When two referenced drawings share a file name and a layer name, both
+                        // produce the same "file|layer" key, and only the first handle is kept.
+                        if (!xRefLayers.ContainsKey(lxname))
+                            xRefLayers.Add(lxname, handle);
                         lflags = 0;
                         if (layer.Frozen && layer.Name != MainDoc.ActiveLayer.Name) lflags += 1;
                         if (layer.Lock) lflags += 4;
@@ -796,7 +797,7 @@ namespace talveRia
                 }
 
                 AddRecord(41, styl.ArrowSize);
-                if (styl.PostString == "")
+                if (!string.IsNullOrEmpty(styl.PostString))
                 {
                     AddRecord(3, styl.PostString);
                 }
@@ -848,9 +849,8 @@ namespace talveRia
                 cnt = styl.DimAunit.GetHashCode();
                 AddRecord(valueCode, cnt.ToString());
 
-                // Group 275 is written twice, first with the angular unit and then with the
-                // fractional type.
-                valueCode = 275;
+                // Group 275 carries the angular unit and group 276 the fractional type.
+                valueCode = 276;
                 cnt = styl.FractionalType.GetHashCode();
                 AddRecord(valueCode, cnt.ToString());
 
