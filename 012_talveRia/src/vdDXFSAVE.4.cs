@@ -137,7 +137,8 @@ namespace talveRia
                             // "WALLS" give "site|WALLS".
                             string finalLayName = FileNameWithoutExt + "|" + lname;
                             AddRecord(2, StringToDXF(finalLayName));
-                            xRefLayers.Add(finalLayName, handleLayer);
+                            if (!xRefLayers.ContainsKey(finalLayName))
+                                xRefLayers.Add(finalLayName, handleLayer);
                             i = 0;
                             if (vlayer2.Frozen && vlayer2.Name != MainDoc.ActiveLayer.Name)
                                 i = i + 1;
