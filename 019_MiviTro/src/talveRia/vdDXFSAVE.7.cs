@@ -136,16 +136,13 @@ namespace talveRia
             {
                 AddRecord(0, "PDFREFERENCE");
 
-                // A figure with an empty handle is given a new handle, but the handle written to
-                // the file comes from a separate CreateNewHandle call, so it differs from the one
-                // assigned to the figure.
+                // A figure with an empty handle is given a new handle, and that same handle is
+                // the one written to the file.
                 if (entity.Handle.ToStringValue() == "")
                 {
                     MiviTro.Professional.vdObjects.vdHandle hndl =
                                                         new MiviTro.Professional.vdObjects.vdHandle(MainDoc.CreateNewHandle());
-                    MiviTro.Professional.vdObjects.vdHandle physicalhandle =
-                                         new MiviTro.Professional.vdObjects.vdHandle(MainDoc.CreateNewHandle());
-                    string myphysicalhandle = physicalhandle.ToStringValue();
+                    string myphysicalhandle = hndl.ToStringValue();
                     AddRecord(5, myphysicalhandle);
                     entity.ModifyHandle(hndl, MainDoc);
                 }
