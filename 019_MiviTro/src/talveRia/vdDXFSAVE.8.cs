@@ -424,7 +424,7 @@ namespace talveRia
                    }
                    else if (layout.Name != MainDoc.ActiveLayOut.Name)
                    {
-                       if (MainDoc.ActiveLayOut is vdLayoutSplit && layout.Name == "Layout1")
+                       if (MainDoc.ActiveLayOut is vdLayoutSplit && layout == GetSplitPaperLayout())
                            AddRecord(330, BlockHandles.FindHandleFromBlockTable("*Paper_Space"));
                        else
                        {

@@ -277,7 +277,7 @@ namespace talveRia
                     if (version == 14)
                         lname = "*Paper_Space";
                     else
-                        if (layt.Name == MainDoc.ActiveLayOut.Name ||  (MainDoc.ActiveLayOut is MiviTro.Professional.vdPrimaries.vdLayoutSplit && layt.Name == "Layout1"))
+                        if (layt.Name == MainDoc.ActiveLayOut.Name ||  (MainDoc.ActiveLayOut is MiviTro.Professional.vdPrimaries.vdLayoutSplit && layt == GetSplitPaperLayout()))
                             lname = "*Paper_Space";
                         else
                         {
@@ -590,10 +590,10 @@ namespace talveRia
 					break;
 				}
 			}
-            // A split layout has no paper space of its own, so the layout named Layout1 is used in
-            // its place.
+            // A split layout has no paper space of its own, so the layout named Layout1, or else
+            // the first paper layout, is used in its place.
             if (lay is vdLayoutSplit)
-                lay = MainDoc.LayOuts.FindName("Layout1");
+                lay = GetSplitPaperLayout();
 
 			lname = "*Paper_Space";
 			newhandle = BlockHandles.FindHandleFromBlockTable(lname);
@@ -608,6 +608,18 @@ namespace talveRia
 
         private void AddSections(string owner)
         {
+        }
+
+        private vdLayout GetSplitPaperLayout()
+        {
+            vdLayout found = MainDoc.LayOuts.FindName("Layout1");
+            if (found != null) return found;
+            foreach (vdLayout tlay in MainDoc.LayOuts)
+            {
+                if (tlay.Deleted || tlay is vdLayoutSplit) continue;
+                return tlay;
+            }
+            return null;
         }
 
         /// <summary>
