@@ -713,7 +713,7 @@ namespace talveRia
             el.ECSMatrix.Transform(p);
             AddRecord(70, 0.0); //Spline-type flag: 1 = Planar spline curve fit to points 2 = Spline is cubic 4 = Rational
             AddRecord(71, 3.0); //Degree of the spline curve
-            AddRecord(72, k.Count); //Number of knots
+            AddRecord(72, Math.Min(k.Count, p.Count + 3 + 1)); //Number of knots
             AddRecord(73, p.Count); //Number of control points
             AddRecord(74, 0.0); //Number of fit data defined
             AddRecord(42, 0.0000000001); //Tolerance: knot tolerance used for testing input data; default = 0.0000001
