@@ -470,7 +470,7 @@ namespace talveRia
                             // If the active layout is not model, it keeps the plain "*Paper_Space"
                             // block (else branch below), and every other layout takes the next
                             // numbered one.
-                            if (MainDoc.ActiveLayOut is vdLayoutSplit && wlt.Name == "Layout1")
+                            if (MainDoc.ActiveLayOut is vdLayoutSplit && wlt == GetSplitPaperLayout())
                             {
                                 AddRecord(330, BlockHandles.FindHandleFromBlockTable("*Paper_Space"));
                             }

@@ -549,7 +549,7 @@ namespace talveRia
                         // Otherwise the active layout is named *Paper_Space, or the layout named
                         // Layout1 when the active layout is a split layout. All other layouts are
                         // numbered.
-                        if (lay.Name == this.MainDoc.ActiveLayOut.Name  || (this.MainDoc.ActiveLayOut is vdLayoutSplit && lay.Name == "Layout1"))
+                        if (lay.Name == this.MainDoc.ActiveLayOut.Name  || (this.MainDoc.ActiveLayOut is vdLayoutSplit && lay == GetSplitPaperLayout()))
                             paperspacename = "*Paper_Space";
                         else
                         {
@@ -891,7 +891,7 @@ namespace talveRia
                 vdLayout ActiveLayout = MainDoc.ActiveLayOut;
                 // When the model layout is active, the first live layout that is not split
                 // supplies the *Paper_Space contents. A split layout is replaced by the layout
-                // named Layout1.
+                // named Layout1, or else the first paper layout.
                 if (ActiveLayout.Name.ToLower(CultureInfo.InvariantCulture) == "model")
                 {
                     foreach (vdLayout lay in MainDoc.LayOuts)
@@ -903,7 +903,7 @@ namespace talveRia
                 }
                 
                 if(ActiveLayout is vdLayoutSplit)
-                    ActiveLayout = MainDoc.LayOuts.FindName("Layout1");
+                    ActiveLayout = GetSplitPaperLayout();
 
                 string layoutname = "*Paper_Space";
                 string h0 = BlockHandles.FindHandleFromBlockTable(layoutname);
@@ -918,6 +918,18 @@ namespace talveRia
 
         private void AddSections(string owner)
         {
+        }
+
+        private vdLayout GetSplitPaperLayout()
+        {
+            vdLayout found = MainDoc.LayOuts.FindName("Layout1");
+            if (found != null) return found;
+            foreach (vdLayout tlay in MainDoc.LayOuts)
+            {
+                if (tlay.Deleted || tlay is vdLayoutSplit) continue;
+                return tlay;
+            }
+            return null;
         }
 
         /// <summary>
