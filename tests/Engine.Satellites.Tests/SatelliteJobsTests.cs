@@ -145,6 +145,58 @@ namespace Engine.Satellites.Tests
         }
 
         [Fact]
+        public void DxfSaveLeavesAnAttributeValueWithALineBreakAsItIs()
+        {
+            vdDocument doc = NewDocument();
+            vdBlock block = new vdBlock(doc, "TAG");
+            block.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(1, 0, 0)));
+            doc.Blocks.AddItem(block);
+            vdInsert insert = new vdInsert(doc, block, new gPoint(0, 0, 0), 0, 1, 1, 1);
+            vdAttrib attrib = new vdAttrib(doc);
+            attrib.TagString = "NOTE";
+            attrib.ValueString = "FIRST\nSECOND";
+            string value = attrib.ValueString;
+            insert.Attributes.AddItem(attrib);
+            doc.Model.Entities.AddItem(insert);
+            Assert.True(new talveRia.vdDXFSAVE().SaveDXF(doc, Path.Combine(mFolder, "attrib.dxf")));
+            Assert.Equal(value, attrib.ValueString);
+        }
+
+        [Fact]
+        public void DxfSaveWritesTheDrawingWithAMultilineOfOneVertex()
+        {
+            vdDocument doc = NewDocument();
+            vdMultiline multiline = new vdMultiline(doc);
+            multiline.VertexList = new Vertexes(new gPoints(new gPoint[] { new gPoint(2, 2, 0) }));
+            doc.Model.Entities.AddItem(multiline);
+            doc.Model.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(10, 0, 0)));
+            string saved = Path.Combine(mFolder, "multiline.dxf");
+            Assert.True(new talveRia.vdDXFSAVE().SaveDXF(doc, saved));
+            vdDocument back = NewDocument();
+            Assert.True(back.Open(saved));
+            Assert.NotNull(Find<vdLine>(back));
+        }
+
+        [Fact]
+        public void DxfDimensionStyleReadsBackItsSuffixAngularUnitAndFractions()
+        {
+            vdDocument doc = NewDocument();
+            vdDimstyle style = doc.DimStyles.Standard;
+            style.PostString = "<> mm";
+            style.DimAunit = AUnits.AUnitType.au_Radians;
+            style.FractionalType = FractionalTypeEnum.NotStacked;
+            doc.Model.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(10, 0, 0)));
+            string saved = Path.Combine(mFolder, "dimstyle.dxf");
+            Assert.True(new talveRia.vdDXFSAVE().SaveDXF(doc, saved));
+            vdDocument back = NewDocument();
+            Assert.True(back.Open(saved));
+            vdDimstyle read = back.DimStyles.Standard;
+            Assert.Equal("<> mm", read.PostString);
+            Assert.Equal(AUnits.AUnitType.au_Radians, read.DimAunit);
+            Assert.Equal(FractionalTypeEnum.NotStacked, read.FractionalType);
+        }
+
+        [Fact]
         public void DwgWithoutTheNativeConverterFailsAndDxfStillSaves()
         {
             vdDocument doc = NewDocument();
