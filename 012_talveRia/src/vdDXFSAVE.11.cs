@@ -69,7 +69,7 @@ namespace talveRia
 				if (generalhandle != owner & add67) AddRecord(67, "1");
 				AddRecord(8, Fix31CharLimit(StringToDXF(ValidateTableName12(entity.Layer.Name)))); 
 
-				if (!entity.LineType.IsByLayer()) AddRecord(6, entity.LineType.Name);
+				if (entity.LineType != null && !entity.LineType.IsByLayer()) AddRecord(6, entity.LineType.Name);
                 if (hatch != null)
                 {
 					// Hatches always write group 62. A ByBlock fill colour is replaced by the
