@@ -41,7 +41,7 @@ namespace talveRia
                             arr = new MiviTro.Professional.vdCollections.StringArray();
                             foreach (vdFigure fig in sortLayout.Entities)
                             {
-                                arr.AddItem(fig.Handle.ToStringValue());
+                                arr.AddItem(string.Format("{0,16}", fig.Handle.ToStringValue()));
                             }
                             sortLayout.Entities.MakeIndexDictionary();
                         }
