@@ -944,6 +944,7 @@ namespace talveRia
                                     case 3:
                                         vdImageDef im = MainDoc.Images.Add(ConvertString(storedRec.ValueStr));
                                         ReadCurrentRecord();
+                                        dic.mRecords.AddItem(new DxfRecord(storedRec));
                                         if (storedRec.CodeStr == 350)
                                         {
                                             MainDoc.RegisterObjectHandle( im,(new vdHandle(storedRec.ValueStr)));
