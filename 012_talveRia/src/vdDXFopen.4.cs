@@ -664,7 +664,7 @@ namespace talveRia
                     {
                         return true;
                     }
-                } while (rec.ValueStr != "}");
+                } while (rec.ValueStr != "}" && rec.CodeStr != 1001);
             }
             else
             {
