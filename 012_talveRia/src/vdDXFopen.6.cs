@@ -190,7 +190,7 @@ namespace talveRia
 			string attname = "";
 			String style = "Standard";
 			bool visible = false;
-			bool isconstant= false ,isembedded=false , islocked=false, lockread=false;
+			bool isconstant= false ,isembedded=false , islocked=false, lockread=false, tagread=false;
 			String className="";
 			 
 			DxfRecord DxfRec = CurrentRecord;
@@ -233,6 +233,7 @@ namespace talveRia
 							break;
 						case 2:
 							layoutname = ConvertString(DxfRec.ValueStr);
+							tagread = true;
 							break; 
 						case 3:
 							attb.TextString = ConvertString(DxfRec.ValueStr);
@@ -339,9 +340,9 @@ namespace talveRia
 							}
 							break;
 						case 280:
-							// Only the first code 280 outside an embedded object sets the lock.
-							// Later 280 records are ignored because lockread stays true.
-							if (isembedded || lockread)
+							// Only the first code 280 after the tag and outside an embedded object
+							// sets the lock. Later 280 records are ignored because lockread stays true.
+							if (isembedded || lockread || !tagread)
 								break;
 
 							if (className == "AcDbAttributeDefinition")
