@@ -197,6 +197,29 @@ namespace Engine.Satellites.Tests
         }
 
         [Fact]
+        public void DxfSavedLockedAttributeReadsBackLocked()
+        {
+            vdDocument doc = NewDocument();
+            // From 2010 on the writer puts a version 280 before the tag and the lock flag 280 after it.
+            doc.FileProperties.ExternalFileVersion = "DXF2010";
+            vdBlock block = new vdBlock(doc, "TAGGED");
+            vdAttribDef def = new vdAttribDef(doc);
+            def.TagString = "REF";
+            def.TextString = "DB1";
+            def.IsLockedPosition = true;
+            block.Entities.AddItem(def);
+            doc.Blocks.AddItem(block);
+            string saved = Path.Combine(mFolder, "locked.dxf");
+            Assert.True(new talveRia.vdDXFSAVE().SaveDXF(doc, saved));
+
+            vdDocument back = NewDocument();
+            Assert.True(back.Open(saved));
+            vdAttribDef read = back.Blocks.FindName("TAGGED").Entities.OfType<vdAttribDef>().Single();
+            Assert.Equal("REF", read.TagString);
+            Assert.True(read.IsLockedPosition);
+        }
+
+        [Fact]
         public void DwgWithoutTheNativeConverterFailsAndDxfStillSaves()
         {
             vdDocument doc = NewDocument();
