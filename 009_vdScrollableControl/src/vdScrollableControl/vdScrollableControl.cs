@@ -470,10 +470,9 @@ namespace vdScrollableControl
                 if (text != null && text != "" && text_tolower != "model")
                 {
                     (BaseControl.ActiveDocument.LayOuts.Add(text) as vdPrimary).Deleted = false;
-                    // The index is set before ReFillTabs, which disables the change event and
-                    // reselects the active layout tab, so this does not activate the new layout.
-                    TabLayouts.SelectedIndex = BaseControl.ActiveDocument.LayOuts.Count;
                     ReFillTabs();
+                    // The new layout's tab is found by name; selecting it activates that layout.
+                    TabLayouts.SelectedTab = TabLayouts.TabPages[text];
                 }
 
             }
