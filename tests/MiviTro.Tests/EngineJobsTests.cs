@@ -1,6 +1,7 @@
 using System;
 using System.Drawing;
 using System.IO;
+using System.Linq;
 using MiviTro.Geometry;
 using MiviTro.Professional.Components;
 using MiviTro.Professional.Constants;
@@ -312,6 +313,43 @@ namespace MiviTro.Tests
             Assert.Equal(4.0, inner.Height, 6);
             // An offset of four would cross the opposite long side, so no curve is left.
             Assert.Equal(0, rect.getOffsetCurve(-4).Count);
+        }
+
+        [Fact]
+        public void Text_style_whose_mask_is_off_copies_into_another_drawing()
+        {
+            vdDocument source = NewDocument();
+            vdTextstyle style = source.TextStyles.Add("MASKED");
+            style.BackGroundMask = true;
+            style.BackGroundMask = false;
+            vdDocument target = NewDocument();
+            vdTextstyle copy = target.TextStyles.InsertCopyOf(style);
+            Assert.False(copy.BackGroundMask);
+            Assert.NotNull(copy.BackGroundMaskColor);
+        }
+
+        [Fact]
+        public void Proxy_figure_keeps_its_figures_when_saved_and_opened()
+        {
+            vdDocument doc = NewDocument();
+            // The reader makes a proxy figure for a custom figure whose class is missing.
+            vdFigure proxy = (vdFigure)doc.Activator.CreateInstance("vdProxyFigure");
+            proxy.SetUnRegisterDocument(doc);
+            ((IvdProxyFigureExport)proxy).DrawEntities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(4, 2, 0)));
+            doc.Model.Entities.AddItem(proxy);
+            string file = Path.Combine(Path.GetTempPath(), "mivitro_proxy_" + Guid.NewGuid().ToString("N") + ".vdml");
+            try
+            {
+                Assert.True(doc.SaveAs(file));
+                vdDocument opened = NewDocument();
+                Assert.True(opened.Open(file));
+                IvdProxyFigureExport read = Assert.IsAssignableFrom<IvdProxyFigureExport>(Assert.Single(opened.Model.Entities.Cast<vdFigure>()));
+                Assert.Equal(4.0, Assert.IsType<vdLine>(Assert.Single(read.DrawEntities.Cast<vdFigure>())).EndPoint.x, 6);
+            }
+            finally
+            {
+                if (File.Exists(file)) File.Delete(file);
+            }
         }
     }
 }
