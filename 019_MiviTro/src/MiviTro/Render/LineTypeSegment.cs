@@ -387,7 +387,7 @@ namespace MiviTro.Render
             return string.Format("{0},{1},{2},{3},{4},{5},{6},{7},{8}",
 				mflag.ToString(), Serializer.DoubleToString(mdashLen, PosFormat), mshapenumber.ToString(),
 				Serializer.DoubleToString(mshapeOffsetX, PosFormat), Serializer.DoubleToString(mshapeOffsetY, PosFormat), Serializer.DoubleToString(mshapeScale, PosFormat), Serializer.DoubleToString(mshapeRotation, PosFormat),
-                mshapeText, (ShapeStyle != null ? ShapeStyle.OwnerStyleName : ""));
+                mshapeText, (ShapeStyle != null ? ShapeStyle.OwnerStyleName : shapefontfilename));
         }
 		#region MiviTro.Serialize.IVDSerialise Members
 		/// <summary>
