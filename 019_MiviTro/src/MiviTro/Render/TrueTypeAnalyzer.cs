@@ -193,7 +193,8 @@ namespace MiviTro.Render
 				using (Graphics graphics = Graphics.FromImage(bitmap)) 
 				{
 					IntPtr hdc = graphics.GetHdc();
-					GDIDraw.GDI.SelectObject(hdc, font.ToHfont());
+					IntPtr hfont = font.ToHfont();
+					IntPtr oldFont = GDIDraw.GDI.SelectObject(hdc, hfont);
 					// A call with a zero buffer size returns the number of bytes the native
 					// outline needs.
 					int buffersize = (int)GetGlyphOutline(hdc, c, TextDataFormat.GGO_NATIVE, out gm, 0, IntPtr.Zero, ref mat);
@@ -257,9 +258,11 @@ namespace MiviTro.Render
 					}
 					finally 
 					{
-						// Runs even when the exception above is thrown, so the unmanaged buffer is
-						// always released.
+						// Runs even when the exception above is thrown, so the unmanaged buffer and
+						// the font handle are always released.
 						Marshal.FreeHGlobal(buf);
+						GDIDraw.GDI.SelectObject(hdc, oldFont);
+						GDIDraw.GDI.DeleteObject(hfont);
 					}
 
 					graphics.ReleaseHdc(hdc);
