@@ -121,5 +121,30 @@ namespace Engine.Satellites.Tests
                 try { Directory.Delete(folder, true); } catch { }
             }
         }
+
+        [Fact]
+        public void BoundaryPickedInAViewLeavesTheHatchDisplayAsItWas()
+        {
+            using (Form form = new Form())
+            {
+                vdControls.vdFramedControl framed = new vdControls.vdFramedControl();
+                framed.Dock = DockStyle.Fill;
+                form.Controls.Add(framed);
+                form.Show();
+                Application.DoEvents();
+                vdDocument doc = framed.BaseControl.ActiveDocument;
+                doc.New();
+                gPoint[] c = { new gPoint(0, 0, 0), new gPoint(10, 0, 0), new gPoint(10, 10, 0), new gPoint(0, 10, 0) };
+                for (int i = 0; i < 4; i++)
+                    doc.Model.Entities.AddItem(new vdLine(doc, c[i], c[(i + 1) % 4]));
+                doc.ZoomExtents();
+                Application.DoEvents();
+                // No cancel key, so the pick does not peek at the Windows message queue.
+                Vertexes boundary = BoundaryPoly.getBoundaryPoly(new gPoint(5, 5, 0), doc, doc.Model.Entities, 0.001, Keys.None, BoundaryPoly.BoundaryPolyFlags.None);
+                Assert.Equal(5, boundary.Count); // the four corners and the first again
+                Assert.True(doc.GlobalRenderProperties.ShowHatches);
+                form.Close();
+            }
+        }
     }
 }
