@@ -351,5 +351,30 @@ namespace MiviTro.Tests
                 if (File.Exists(file)) File.Delete(file);
             }
         }
+
+        [Fact]
+        public void Saved_line_type_keeps_the_name_of_a_text_style_not_in_the_drawing()
+        {
+            vdDocument doc = NewDocument();
+            vdLineType lt = new vdLineType(doc, "GASLINE");
+            MiviTro.Render.LineTypeSegment text = new MiviTro.Render.LineTypeSegment();
+            text.FromString("TTF_TEXT,0,0,0,0,1,0,GAS,GASFONT");
+            Assert.EndsWith(",GAS,GASFONT", text.ToString());
+            lt.Segments.AddItem(new MiviTro.Render.LineTypeSegment(1.0));
+            lt.Segments.AddItem(text);
+            doc.LineTypes.AddItem(lt);
+            string file = Path.Combine(Path.GetTempPath(), "mivitro_job_" + Guid.NewGuid().ToString("N") + ".vdml");
+            try
+            {
+                Assert.True(doc.SaveAs(file));
+                vdDocument opened = NewDocument();
+                Assert.True(opened.Open(file));
+                Assert.Equal("GASFONT", opened.LineTypes.FindName("GASLINE").Segments[1].ShapeStyleName);
+            }
+            finally
+            {
+                if (File.Exists(file)) File.Delete(file);
+            }
+        }
     }
 }
