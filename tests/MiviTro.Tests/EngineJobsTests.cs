@@ -376,5 +376,17 @@ namespace MiviTro.Tests
                 if (File.Exists(file)) File.Delete(file);
             }
         }
+
+        [Fact]
+        public void Volume_of_a_box_whose_depth_is_no_whole_number_of_steps()
+        {
+            vdDocument doc = NewDocument();
+            vdPolyface box = new vdPolyface(doc);
+            box.CreateBox(new gPoint(0, 0, 0), 2, 2, 1, 0);
+            double volume;
+            // Depth 1 with step 0.3 gives the slabs 0.3, 0.3, 0.3 and 0.1.
+            Assert.True(box.Volume(0.3, out volume));
+            Assert.Equal(4.0, volume, 6);
+        }
     }
 }
