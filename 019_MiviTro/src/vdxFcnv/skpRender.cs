@@ -175,8 +175,8 @@ namespace vdxFcnv
                     else if (doc.Version.StartsWith("skp.21", StringComparison.InvariantCultureIgnoreCase))
                         ver = SUModelVersion.SUModelVersion_SU2015;
 
-                    // The native API expects the path as UTF-8 bytes.
-                    var resSave = API_Save.SUModelSaveToFileWithVersion(model, System.Text.Encoding.UTF8.GetBytes(filename), ver);
+                    // The native API expects the path as zero-terminated UTF-8 bytes.
+                    var resSave = API_Save.SUModelSaveToFileWithVersion(model, System.Text.Encoding.UTF8.GetBytes(filename + "\0"), ver);
                     if (resSave != SUResult.SU_ERROR_NONE)
                     {
                         retVal = 2;
@@ -397,7 +397,7 @@ namespace vdxFcnv
                 if (layer.Deleted || Layers.ContainsKey(layer)) continue;
                 nint skLayer = System.IntPtr.Zero;
                 if (API_Save.SULayerCreate(ref skLayer) != SUResult.SU_ERROR_NONE) continue;
-                if (API_Save.SULayerSetName(skLayer, System.Text.Encoding.UTF8.GetBytes(layer.Name)) != SUResult.SU_ERROR_NONE) continue;
+                if (API_Save.SULayerSetName(skLayer, System.Text.Encoding.UTF8.GetBytes(layer.Name + "\0")) != SUResult.SU_ERROR_NONE) continue;
                 // The standard layer always stays visible. Other layers are hidden when frozen.
                 if (!object.ReferenceEquals(layer, doc.Layers.Standard))
                 {
@@ -486,7 +486,7 @@ namespace vdxFcnv
             if (Blocks.ContainsKey(block)) return Blocks[block];
             nint def = System.IntPtr.Zero;
             if (API_Save.SUComponentDefinitionCreate(ref def) != SUResult.SU_ERROR_NONE) return empty;
-            if (API_Save.SUComponentDefinitionSetName(def, System.Text.Encoding.UTF8.GetBytes(block.Name)) != SUResult.SU_ERROR_NONE) return empty;
+            if (API_Save.SUComponentDefinitionSetName(def, System.Text.Encoding.UTF8.GetBytes(block.Name + "\0")) != SUResult.SU_ERROR_NONE) return empty;
             if (API_Save.SUModelAddComponentDefinitions(model, new nint(1), ref def) != SUResult.SU_ERROR_NONE) return empty;
             Blocks.Add(block, def);
             return Blocks[block];
