@@ -32,9 +32,9 @@ namespace vdxFcnv
 			{
 				return 100;
 			}			
-			// The file name goes to the native API as UTF-8 bytes, so non-ASCII paths reach it
+			// The file name goes to the native API as zero-terminated UTF-8 bytes, so non-ASCII paths reach it
 			// unchanged.
-			if (SKUPAPI.API_Load.SUModelCreateFromFile(ref model, System.Text.Encoding.UTF8.GetBytes(filename)) != SKUPAPI.SUResult.SU_ERROR_NONE)
+			if (SKUPAPI.API_Load.SUModelCreateFromFile(ref model, System.Text.Encoding.UTF8.GetBytes(filename + "\0")) != SKUPAPI.SUResult.SU_ERROR_NONE)
 			{
 				result = 6;
 			}
