@@ -1589,7 +1589,7 @@ namespace vdxFcnv {
     [UnmanagedFunctionPointer(CallingConvention.Cdecl)] public delegate IntPtr SUGroupToDrawingElement_delegate(IntPtr group);
 
     [UnmanagedFunctionPointer(CallingConvention.Cdecl)] public delegate SUResult SUStringGetUTF16Length_delegate(IntPtr string_ref, ref IntPtr out_length);
-    [UnmanagedFunctionPointer(CallingConvention.Cdecl)] public delegate SUResult SUStringGetUTF16_delegate(IntPtr string_ref, IntPtr char_array_length, [In] char[] out_char_array, ref IntPtr out_number_of_chars_copied);
+    [UnmanagedFunctionPointer(CallingConvention.Cdecl, CharSet = CharSet.Unicode)] public delegate SUResult SUStringGetUTF16_delegate(IntPtr string_ref, IntPtr char_array_length, [Out] char[] out_char_array, ref IntPtr out_number_of_chars_copied);
     [UnmanagedFunctionPointer(CallingConvention.Cdecl)] public delegate SUResult SUStringGetUTF8Length_delegate(IntPtr string_ref, ref IntPtr out_length);
     /// <summary>
     /// Byte arrays are pinned during the call, so native writes into out_char_array reach the
