@@ -293,6 +293,23 @@ namespace Engine.Satellites.Tests
         }
 
         [Fact]
+        public void HpglExportPutsTheDrawingsLeftEdgeAtThePlotOrigin()
+        {
+            vdDocument doc = NewDocument();
+            doc.Model.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(30, 0, 0)));
+            doc.Model.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(0, 10, 0)));
+            doc.ZoomExtents();
+            string file = Path.Combine(mFolder, "origin.hpg");
+            Assert.True(doc.SaveAs(file));
+            // The print window starts at the drawing's left edge, x 0, and the paper at plotter x 0:
+            // both lines start there (each figure starts with a pen-up move to its first point).
+            int[] xs = System.Text.RegularExpressions.Regex.Matches(File.ReadAllText(file), @"PU,(-?\d+),(-?\d+)")
+                .Cast<System.Text.RegularExpressions.Match>().Select(m => int.Parse(m.Groups[1].Value)).ToArray();
+            Assert.NotEmpty(xs);
+            Assert.Equal(0, xs.Min());
+        }
+
+        [Fact]
         public void PrintedPdfHoldsTheTexts()
         {
             vdPolyline hatch;
