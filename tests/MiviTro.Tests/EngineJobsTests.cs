@@ -304,6 +304,24 @@ namespace MiviTro.Tests
         }
 
         [Fact]
+        public void Script_import_with_a_line_lacking_its_argument_restores_the_open_flags()
+        {
+            vdDocument doc = NewDocument();
+            string file = Path.Combine(Path.GetTempPath(), "mivitro_script_" + Guid.NewGuid().ToString("N") + ".txt");
+            File.WriteAllText(file, "line 0,0,0 10,0,0\r\nlayer\r\n");
+            try
+            {
+                try { doc.ImportWebScriptCommands(file, null); }
+                catch (IndexOutOfRangeException) { }
+                Assert.Equal(vdDocument.OpenFlagsEnum.None, doc.Openflags);
+            }
+            finally
+            {
+                File.Delete(file);
+            }
+        }
+
+        [Fact]
         public void Inward_offset_of_a_rectangle_keeps_it_from_flipping()
         {
             vdDocument doc = NewDocument();
