@@ -512,7 +512,6 @@ namespace RevitLinkOM
             if (M == null || M == "None")
             {
                 comboBoxMethod.SelectedItem = null;
-                if (W == null || W == "None") comboBoxMethod.Items.Clear();
             }
             else
             {
