@@ -1,4 +1,0 @@
-Partial Class MinorWorks_Page_22
-    Inherits System.Windows.Forms.UserControl
-
-End Class
