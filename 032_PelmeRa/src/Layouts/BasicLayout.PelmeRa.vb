@@ -83,7 +83,7 @@ Namespace Layouts
             Return s
         End Function
 
-        ' Board rebuild (BasicLayout.9): module slots taken so far and old-to-new circuit indices.
+        ' Board rebuild (BasicLayout.ConvertBoardType): module slots taken so far and old-to-new circuit indices.
         <NonSerialized()> Protected usedModuleSlots As List(Of Boolean)
         <NonSerialized()> Protected oldIndex_newIndex_map As Dictionary(Of UInteger, UInteger)
 
