@@ -1,5 +1,5 @@
 ' The row-change event classes and delegates of the ELEMENT, Labels and TopFrame tables, written as the
-' generator writes the DB table's (VoltageDropDataSet.10.Designer.vb).
+' generator writes the DB table's (VoltageDropDataSet.TopFrameRowAndDBRowChangeEvent.Designer.vb).
 Partial Public Class VoltageDropDataSet
 
     Public Class ELEMENTRowChangeEvent
