@@ -1,5 +1,5 @@
 // The reader methods for SPLINE, POLYLINE (with its VERTEX records) and 3DFACE, which this copy of the
-// reader calls from AddEntity; taken from the other copy of the class (012_talveRia vdDXFopen.7.cs, vdDXFopen.8.cs).
+// reader calls from AddEntity; taken from the other copy of the class (012_talveRia vdDXFopen.Polylines.cs, vdDXFopen.FaceSolidText.cs).
 using System;
 using System.Globalization;
 using MiviTro.Geometry;
