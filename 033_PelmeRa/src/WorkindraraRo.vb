@@ -845,7 +845,6 @@ Public Class WorkindraraRo
                     Dim element As ElectricalOMCommon.element = _local_tree_node
                     If element.TreeNodeType = 1 Or element.TreeNodeType = 2 Then
 
-                        'issue 4316 
                         If element.useCPD Then ' CPD exist 
                             Dim dbIncomersModuleNum As Integer = element.type
                             Dim _device As ElectricalOMCommon.DeviceIn = db.DeviceInIncomerSC
