@@ -683,7 +683,7 @@ Partial Public Class pdselector2
         Me.PanelParallelProtection.PerformLayout()
         Me.ResumeLayout(False)
         Me.PerformLayout()
-        ' The search handlers in pdselector2.2.vb carry no Handles clause and are joined here.
+        ' The search handlers in pdselector2.Search.vb carry no Handles clause and are joined here.
         AddHandler Me.ListBoxSearch.DrawItem, AddressOf Me.ListBoxSearch_DrawItem
         AddHandler Me.ListBoxSearch.KeyDown, AddressOf Me.ListBoxSearch_KeyDown
         AddHandler Me.ListBoxSearch.MouseDoubleClick, AddressOf Me.ListBoxSearch_MouseDoubleClick
