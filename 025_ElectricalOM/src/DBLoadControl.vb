@@ -20,7 +20,7 @@ End Class
 ''' The loads tab of a project window for the selected board: its description and yearly energy,
 ''' and per line (L1, L2, L3) the connected, diversified, diversified + spare, renewable and BESS
 ''' loads in kVA and amperes with a bar of each line's share. The project window fills the
-''' boxes (main.17); this control lays them out, names the lines and colours the bars.
+''' boxes (main.ShowDbLoads); this control lays them out, names the lines and colours the bars.
 ''' </summary>
 Public Class DBLoadControl
     Inherits UserControl

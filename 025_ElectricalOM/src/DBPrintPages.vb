@@ -3,7 +3,7 @@
 ''' correction panel: the incoming supply first, then one column per way with the way number, the
 ''' way's devices as drawn on the schematic, the conductor and the circuit description. Each page
 ''' is a layer named by its page number; layer "0" holds the border and title frame shown on
-''' every page. Opened as a dialog from the board menu (main.73) or, hidden, by the report
+''' every page. Opened as a dialog from the board menu (main.ExportAndZoomButtons) or, hidden, by the report
 ''' builder, which calls Init with its own document, then build and getPagePdf for each board.
 ''' </summary>
 Public Class DBPrintPages

@@ -179,7 +179,7 @@ Public Class DetailsTests
                 Assert.Equal("IEEE 1584 2018", row.Cells(9).Value)
                 Assert.Equal(CStr(Math.Round(arc.Isc, 2)), row.Cells(10).Value)
 
-                ' "Show in schematic" puts the label on the board's breaker in the schematic (main.71).
+                ' "Show in schematic" puts the label on the board's breaker in the schematic (main.ArcLabels).
                 grid.ClearSelection()
                 grid.Rows(0).Selected = True
                 texts.AddRange(Answering(Of Form)(Sub() Invoke(Member(three, "ArcShowInSchematicCheckBoxCell"), "SetFromCell", True), Nothing))
