@@ -23,7 +23,7 @@ Public Class LoadSchedules
             .UndoHistory.PushEnable(False)
             .Palette.Background = Color.White
             .RenderMode = CType(101, vdRender.Mode)
-            .GlobalRenderProperties.RenderingQuality = CType(2, vdRender.RenderingQualityMode)
+            .GlobalRenderProperties.RenderingQuality = vdRender.RenderingQualityMode.HighQuality
             .SketchDistance = 1.0
             .ActionRemoveAll(False)
         End With
