@@ -732,7 +732,7 @@ Public Class ArchFlashControl
                 c.HatchProperties.FillColor.SystemColor = Color.White
                 vDoc.Model.Entities.Add(c)
 
-                Dim t As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "L", "R"), c.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+                Dim t As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "L", "R"), c.Center, radius, VdConstHorJust.VdTextHorCenter, VdConstVerJust.VdTextVerCen, Nothing)
                 vDoc.Model.Entities.Add(t)
 
             End With
@@ -752,7 +752,7 @@ Public Class ArchFlashControl
                 c2.HatchProperties.FillColor.SystemColor = Color.White
                 vDoc.Model.Entities.Add(c2)
 
-                Dim t2 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "V", "L"), c2.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+                Dim t2 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "V", "L"), c2.Center, radius, VdConstHorJust.VdTextHorCenter, VdConstVerJust.VdTextVerCen, Nothing)
                 vDoc.Model.Entities.Add(t2)
 
             End With
@@ -780,7 +780,7 @@ Public Class ArchFlashControl
             c3.HatchProperties.FillColor.SystemColor = Color.White
             vDoc.Model.Entities.Add(c3)
 
-            Dim t3 As New vdText(vDoc, "A", c3.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+            Dim t3 As New vdText(vDoc, "A", c3.Center, radius, VdConstHorJust.VdTextHorCenter, VdConstVerJust.VdTextVerCen, Nothing)
             vDoc.Model.Entities.Add(t3)
 
         End With
@@ -797,7 +797,7 @@ Public Class ArchFlashControl
             c4.HatchProperties.FillColor.SystemColor = Color.White
             vDoc.Model.Entities.Add(c4)
 
-            Dim t4 As New vdText(vDoc, "W", c4.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+            Dim t4 As New vdText(vDoc, "W", c4.Center, radius, VdConstHorJust.VdTextHorCenter, VdConstVerJust.VdTextVerCen, Nothing)
             vDoc.Model.Entities.Add(t4)
 
         End With
@@ -819,11 +819,11 @@ Public Class ArchFlashControl
 
             vDoc.Model.Entities.Add(c5)
 
-            Dim t4 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "L", "R"), c5.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+            Dim t4 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "L", "R"), c5.Center, radius, VdConstHorJust.VdTextHorCenter, VdConstVerJust.VdTextVerCen, Nothing)
             vDoc.Model.Entities.Add(t4)
 
             Dim t5 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "Live working zone" & If(rest_approach IsNot Nothing, " (" & rest_approach & ")", ""), "Restricted Approach"), c5.Center + New gPoint(c5.Radius * 1.5, 0), If(rest_approach IsNot Nothing, 18, radius),
-                                 VdConstHorJust.VdTextHorLeft, CType(100, VdConstVerJust), Nothing)
+                                 VdConstHorJust.VdTextHorLeft, VdConstVerJust.VdTextVerCen, Nothing)
             vDoc.Model.Entities.Add(t5)
 
             ' A throwaway circle at the R row position supplies the legend's upper-left corner.
@@ -845,11 +845,11 @@ Public Class ArchFlashControl
 
             vDoc.Model.Entities.Add(c6)
 
-            Dim t41 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "V", "L"), c6.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+            Dim t41 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "V", "L"), c6.Center, radius, VdConstHorJust.VdTextHorCenter, VdConstVerJust.VdTextVerCen, Nothing)
             vDoc.Model.Entities.Add(t41)
 
             Dim t51 As New vdText(vDoc, If(arc.BoundaryType = ArcCalc.EnumBoundaryType.EN50110, "Vicinity zone", "Limited Approach"), c6.Center + New gPoint(c6.Radius * 1.5, 0), radius,
-                                  VdConstHorJust.VdTextHorLeft, CType(100, VdConstVerJust), Nothing)
+                                  VdConstHorJust.VdTextHorLeft, VdConstVerJust.VdTextVerCen, Nothing)
             vDoc.Model.Entities.Add(t51)
 
         ElseIf restricted_boundary_figure Is Nothing Then
@@ -864,10 +864,10 @@ Public Class ArchFlashControl
         c7.HatchProperties.FillColor.SystemColor = arc_flash.HatchProperties.FillColor.SystemColor
         vDoc.Model.Entities.Add(c7)
 
-        Dim t6 As New vdText(vDoc, "A", c7.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+        Dim t6 As New vdText(vDoc, "A", c7.Center, radius, VdConstHorJust.VdTextHorCenter, VdConstVerJust.VdTextVerCen, Nothing)
         vDoc.Model.Entities.Add(t6)
 
-        Dim t7 As New vdText(vDoc, "Arc Flash Boundary", c7.Center + New gPoint(c7.Radius * 1.5, 0), radius, VdConstHorJust.VdTextHorLeft, CType(100, VdConstVerJust), Nothing)
+        Dim t7 As New vdText(vDoc, "Arc Flash Boundary", c7.Center + New gPoint(c7.Radius * 1.5, 0), radius, VdConstHorJust.VdTextHorLeft, VdConstVerJust.VdTextVerCen, Nothing)
         vDoc.Model.Entities.Add(t7)
 
 
@@ -875,10 +875,10 @@ Public Class ArchFlashControl
         c8.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
         c8.HatchProperties.FillColor.SystemColor = Color.White
         vDoc.Model.Entities.Add(c8)
-        Dim t8 As New vdText(vDoc, "W", c8.Center, radius, CType(6, VdConstHorJust), CType(100, VdConstVerJust), Nothing)
+        Dim t8 As New vdText(vDoc, "W", c8.Center, radius, VdConstHorJust.VdTextHorCenter, VdConstVerJust.VdTextVerCen, Nothing)
         vDoc.Model.Entities.Add(t8)
 
-        Dim t9 As New vdText(vDoc, "Working Distance", c8.Center + New gPoint(c8.Radius * 1.5, 0), radius, VdConstHorJust.VdTextHorLeft, CType(100, VdConstVerJust), Nothing)
+        Dim t9 As New vdText(vDoc, "Working Distance", c8.Center + New gPoint(c8.Radius * 1.5, 0), radius, VdConstHorJust.VdTextHorLeft, VdConstVerJust.VdTextVerCen, Nothing)
         vDoc.Model.Entities.Add(t9)
         p3 = t9.BoundingBox.LowerRight
 
@@ -888,7 +888,7 @@ Public Class ArchFlashControl
         c9.HatchProperties.FillColor.SystemColor = Color.Red
         vDoc.Model.Entities.Add(c9)
 
-        Dim t10 As New vdText(vDoc, "Arc Flash Plasma", c9.Center + New gPoint(c9.Radius * 1.5, 0), radius, VdConstHorJust.VdTextHorLeft, CType(100, VdConstVerJust), Nothing)
+        Dim t10 As New vdText(vDoc, "Arc Flash Plasma", c9.Center + New gPoint(c9.Radius * 1.5, 0), radius, VdConstHorJust.VdTextHorLeft, VdConstVerJust.VdTextVerCen, Nothing)
         vDoc.Model.Entities.Add(t10)
         p3 = t10.BoundingBox.LowerRight
 

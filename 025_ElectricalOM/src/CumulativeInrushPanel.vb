@@ -193,7 +193,7 @@ Public Class CumulativeInrushPanel
 
     Private Function tickedKinds() As db.EnumInrushKinds
         ' The kinds start empty, so with no box ticked the check counts no kind.
-        Dim sk As db.EnumInrushKinds = CType(0, db.EnumInrushKinds)
+        Dim sk As db.EnumInrushKinds = db.EnumInrushKinds.None
         If CheckBoxTransformers.Checked Then
             sk = sk Or db.EnumInrushKinds.Transformers
         End If

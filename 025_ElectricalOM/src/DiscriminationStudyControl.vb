@@ -679,7 +679,7 @@ Public Class DiscriminationStudyControl
             Dim inrushText As New MiviTro.Professional.vdFigures.vdMText(v)
             inrushText.TextString = board._PlanPrefix & vbCrLf & (If(en, "Cumulative inrush, step ", "Αθροιστικό ρεύμα εκκίνησης, βήμα ")) & steps(0).Number & ": " & Im & "A" & vbCrLf & (If(en, "Duration: ", "Διάρκεια: ")) & Math.Round(duration, 3) & "sec"
             inrushText.InsertionPoint = txTxtLoc.InsertionPoint - New MiviTro.Geometry.gPoint(0, 2)
-            inrushText.HorJustify = CType(6, MiviTro.Professional.Constants.VdConstHorJust)
+            inrushText.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdTextHorCenter
             inrushText.Height = 2
             PdViewer1.CurveViewer1.TxInrushTxt = inrushText
         End If

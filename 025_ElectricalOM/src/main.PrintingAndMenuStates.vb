@@ -253,7 +253,7 @@ Partial Public Class main
             End If
             ' The Delete shortcut is removed while drawing so the key does not delete the selected
             ' tree element. Leaving drawing mode sets it back to Keys.Delete.
-            DeleteToolStripMenuItem.ShortcutKeys = CType(0, Keys)
+            DeleteToolStripMenuItem.ShortcutKeys = Keys.None
             Me.SplitContainerPropertiesTab.Panel1Collapsed = True
             Me.LayersComboBox.Enabled = False
             Me.ToolStripComboBoxPaperSize.Enabled = False

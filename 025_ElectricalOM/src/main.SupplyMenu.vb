@@ -136,7 +136,7 @@ Partial Public Class main
             s1.Frequency = 60
             s1.FreqXMultiplier = 1.2
             s1.VoltsPhase = 277
-            s1.PremisesSettings.PremisesType = CType(3, ElectricalOMCommon.PremisesSettings.EnumPremisesType)
+            s1.PremisesSettings.PremisesType = ElectricalOMCommon.PremisesSettings.EnumPremisesType.Other
             s1.VoltDropSetting = 2
             s1._max_valtage_drop = 5
             s1._max_valtage_drop_lights = 5
@@ -452,7 +452,7 @@ Partial Public Class main
                                 ' Only devices whose family type is 8 are updated. Any exception
                                 ' while walking the DeviceIn chain skips the item instead of
                                 ' stopping the update.
-                                If item.DeviceIn Is Nothing OrElse item.DeviceIn.DeviceFamelyParent.DeviceType.Type <> CType(8, DeviceType.EnumDeviceInType) Then Continue For
+                                If item.DeviceIn Is Nothing OrElse item.DeviceIn.DeviceFamelyParent.DeviceType.Type <> DeviceType.EnumDeviceInType.Relay Then Continue For
                             Catch
                                 Continue For
                             End Try

@@ -390,7 +390,7 @@ Partial Class main
         Dim _output_pdf_path As String = Directories.Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf"
 
         ' SpacialTextPdf overrides this export flag with 0.
-        _schematics_control.ActiveDoc.FileProperties.PDFExportProperties = CType(2, Global.MiviTro.Professional.vdObjects.vdFileProperties.PDFExportPropertiesFlags)
+        _schematics_control.ActiveDoc.FileProperties.PDFExportProperties = Global.MiviTro.Professional.vdObjects.vdFileProperties.PDFExportPropertiesFlags.DrawTextAsSelected
 
         If GlobalData.SpacialTextPdf Then
             _schematics_control.ActiveDoc.FileProperties.PDFExportProperties = 0
