@@ -103,7 +103,7 @@ Partial Module Functions
                     If cable.ContainsKey("flexible_cable") Then
                         r = 0.75
                     ElseIf cable("insulation") = "MIC" AndAlso cable("code").ToString.Contains("Bare") Then
-                        If typeElement.DiversityCategory = 0 Then
+                        If typeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                             If copper Then
                                 If reg = GlobalData.EnumRegulation.EU_Ger_EA Then
                                     r = 1.5
@@ -138,7 +138,7 @@ Partial Module Functions
                         Else
                             ' Category 0 gets 1 mm2 copper even under UK. Only other categories
                             ' get 1.5 under UK.
-                            If typeElement.DiversityCategory = 0 Then
+                            If typeElement.DiversityCategory = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                                 If copper Then
                                     r = 1
                                 Else

@@ -601,7 +601,7 @@ Public Class ManualSelectivityStudy
                             text.TextString = tx.Description & vbCrLf & "Inrush:" & tx.InrushMultiplier & "xFLA (" & tx.getInrushTxCurrent & "A)" & vbCrLf & "Duration:" & tx.InrushDuration & "sec"
                             ' The label sits 2 units below the inrush point.
                             text.InsertionPoint = point.InsertionPoint - New MiviTro.Geometry.gPoint(0, 2)
-                            text.HorJustify = 6
+                            text.HorJustify = MiviTro.Professional.Constants.VdConstHorJust.VdTextHorCenter
                             text.Height = 1
                             objects(2) = text
                             objects(3) = tx ' The item that the inrush point is related to

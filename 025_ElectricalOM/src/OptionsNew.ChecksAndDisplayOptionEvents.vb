@@ -175,13 +175,13 @@ Partial Public Class OptionsNew
         ' If OK is pressed with no radio checked, the stored size stays unchanged.
         If f.ShowDialog(Me) = DialogResult.OK Then
             If f.RadioButton1.Checked Then
-                GlobalData.SeparateCPCDefaultSizeNonArmour = 0
+                GlobalData.SeparateCPCDefaultSizeNonArmour = GlobalData.EnumSeparateCPCDefaultSize.Table54_7
             ElseIf f.RadioButton2.Checked Then
-                GlobalData.SeparateCPCDefaultSizeNonArmour = 1
+                GlobalData.SeparateCPCDefaultSizeNonArmour = GlobalData.EnumSeparateCPCDefaultSize.Ph_100
             ElseIf f.RadioButton3.Checked Then
-                GlobalData.SeparateCPCDefaultSizeNonArmour = 2
+                GlobalData.SeparateCPCDefaultSizeNonArmour = GlobalData.EnumSeparateCPCDefaultSize.Ph_50
             ElseIf f.RadioButton4.Checked Then
-                GlobalData.SeparateCPCDefaultSizeNonArmour = 3
+                GlobalData.SeparateCPCDefaultSizeNonArmour = GlobalData.EnumSeparateCPCDefaultSize.Ph_25
             End If
             LinkLabelCPCNonArmour.Text = getSepCPCTextOption(GlobalData.SeparateCPCDefaultSizeNonArmour)
             LinkLabelCPCNonArmour.Tag = CInt(GlobalData.SeparateCPCDefaultSizeNonArmour)
@@ -194,13 +194,13 @@ Partial Public Class OptionsNew
         f.RadioButton1.Text = getSepCPCTextOption(0)
         If f.ShowDialog(Me) = DialogResult.OK Then
             If f.RadioButton1.Checked Then
-                GlobalData.SeparateCPCDefaultSizeArmour = 0
+                GlobalData.SeparateCPCDefaultSizeArmour = GlobalData.EnumSeparateCPCDefaultSize.Table54_7
             ElseIf f.RadioButton2.Checked Then
-                GlobalData.SeparateCPCDefaultSizeArmour = 1
+                GlobalData.SeparateCPCDefaultSizeArmour = GlobalData.EnumSeparateCPCDefaultSize.Ph_100
             ElseIf f.RadioButton3.Checked Then
-                GlobalData.SeparateCPCDefaultSizeArmour = 2
+                GlobalData.SeparateCPCDefaultSizeArmour = GlobalData.EnumSeparateCPCDefaultSize.Ph_50
             ElseIf f.RadioButton4.Checked Then
-                GlobalData.SeparateCPCDefaultSizeArmour = 3
+                GlobalData.SeparateCPCDefaultSizeArmour = GlobalData.EnumSeparateCPCDefaultSize.Ph_25
             End If
             LinkLabelCPCArmour.Text = getSepCPCTextOption(GlobalData.SeparateCPCDefaultSizeArmour)
             LinkLabelCPCArmour.Tag = CInt(GlobalData.SeparateCPCDefaultSizeArmour)

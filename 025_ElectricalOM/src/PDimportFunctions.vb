@@ -84,7 +84,7 @@ Partial Module PDimportFunctions
         ' If the element has no BoardName child, Element returns Nothing and reading Value throws.
         createDB_From_Main._PlanPrefix = x.Element("BoardName").Value
         createDB_From_Main.Text = createDB_From_Main._PlanPrefix
-        createDB_From_Main.PremisesSettings.PremisesType = 3
+        createDB_From_Main.PremisesSettings.PremisesType = ElectricalOMCommon.PremisesSettings.EnumPremisesType.Other
     End Function
 
 #End Region

@@ -235,7 +235,7 @@ Partial Module ReportDataSetFunctions
 
             'Touch
             Dim TouchVoltage As Double = 50
-            If supply.PremisesSettings.TouchVoltageSetting = 1 Then
+            If supply.PremisesSettings.TouchVoltageSetting = ElectricalOMCommon.PremisesSettings.EnumTouchVoltage.TV_25 Then
                 TouchVoltage = 25
             End If
             'RCD

@@ -72,7 +72,7 @@ Partial Module ReportDataSetFunctions
         db_row.description = db.Description
         ' The cable ID line is added only for display schemes 2 and 3, and only when the ID is not
         ' empty.
-        db_row.cable = db.CableSymbolization(True) & vbNewLine & db.CableShortDiscription & If((db.CableDisplayShceme = 2 OrElse db.CableDisplayShceme = 3) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0, vbNewLine & db.CableID, "")
+        db_row.cable = db.CableSymbolization(True) & vbNewLine & db.CableShortDiscription & If((db.CableDisplayShceme = element.EnumCableDisplayShceme.MankupAndCableID OrElse db.CableDisplayShceme = element.EnumCableDisplayShceme.CableIDAndMankup) AndAlso db.CableID IsNot Nothing AndAlso db.CableID.Length > 0, vbNewLine & db.CableID, "")
         If main.ProjectData.ExcludeLengthFromSchedules = False Then
             ' Turkish and Polish are checked through getLangReport, English through lang, and
             ' every other case gets the Greek label.

@@ -134,7 +134,7 @@ Partial Public Class main
             Dim title As New vdRect(doc, bx.UpperLeft, bx.Width, 2 * ct, 0)
             add_figure.Invoke(title)
             Dim text As New vdMText(doc, "Revisions", title.BoundingBox.MidPoint + New gPoint(0, ct / 2), ct)
-            text.HorJustify = 6
+            text.HorJustify = VdConstHorJust.VdTextHorCenter
             add_figure.Invoke(text)
 
             If Not is_schematic Then
