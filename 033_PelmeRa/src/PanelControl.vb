@@ -83,7 +83,7 @@ Partial Public Class PanelControl
     Protected _upward_direction As Boolean = True
     Protected _left_to_right As Boolean = True
     Protected _modules_per_panel As UInt32 = 12
-    Protected _working_drawings As WorkindraraRo
+    Protected _working_drawings As WorkingDrawings
     Protected _template_form As New PanelTemplate
     Protected _panels_pending_placement As List(Of Shape)
     Protected _pending_placement As Boolean
@@ -947,14 +947,14 @@ Partial Public Class PanelControl
 
     ''' <summary>
     ''' The canvas is wiped without a redraw and the group's panels cleared before
-    ''' WorkindraraRo draws the board, so the board is rebuilt from scratch. Busbar groups use
+    ''' WorkingDrawings draws the board, so the board is rebuilt from scratch. Busbar groups use
     ''' the solid busbar drawing; others are drawn with north placement.
     ''' </summary>
     Public Sub _build_panels_internal(ByVal _group As CircuitOM, ByVal _panels_information As PanelsInformation)
         _remove_figures(False)
         DirectCast(_group, GroupOM)._clear_panels()
 
-        _working_drawings = New WorkindraraRo(Me, _template_form.getOptionsFromPanelsInformation(_panels_information))
+        _working_drawings = New WorkingDrawings(Me, _template_form.getOptionsFromPanelsInformation(_panels_information))
 
         If TypeOf (_group) Is BusBarOM Then
             _working_drawings.DrawBoard_SolidBusbar(_group.TreeNode)

@@ -1,6 +1,6 @@
-Public Class WorkindraraRo
+Public Class WorkingDrawings
 
-#Region "Begin WorkindraraRo Class Variable Declarations"
+#Region "Begin WorkingDrawings Class Variable Declarations"
 
     Dim path As String
     Dim NODE As String = "BOARDVIEW"
