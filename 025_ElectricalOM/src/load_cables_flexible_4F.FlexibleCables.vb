@@ -7,7 +7,7 @@ Partial Module load_cables_flexible_4F
     ''' exactly 0 to Count-1: with keys {0, 2} the Count is 2, the first Add here uses key 2, and
     ''' Hashtable.Add throws ArgumentException on the duplicate.
     ''' </summary>
-    Friend Sub mf(ByRef cables As Hashtable)
+    Friend Sub load_cables_flexible(ByRef cables As Hashtable)
 
         Dim cable As Hashtable = Nothing
 

@@ -5,7 +5,7 @@ Partial Module load_cables_other
     ''' Cu. Each XLPE entry's Run70 points at the PVC entry added right after it, so the four blocks
     ''' must keep this order.
     ''' </summary>
-    Friend Sub mg(ByRef cables As Hashtable)
+    Friend Sub load_cables_IS7098_IS1554_SWA(ByRef cables As Hashtable)
 
         Dim cable_ As Hashtable = Nothing
 

@@ -48,7 +48,7 @@ Partial Public Module load_data
         Global.ElectricalOM.load_cables_other.load_cables_IS694(c)
         Global.ElectricalOM.load_cables_other.load_cable_BS6195_Flexible_Coil_End_Lead(c)
         Global.ElectricalOM.load_cables_other.load_cables_Irish(c)
-        Global.ElectricalOM.load_cables_other.mg(c)
+        Global.ElectricalOM.load_cables_other.load_cables_IS7098_IS1554_SWA(c)
         Global.ElectricalOM.load_cables_other.load_TUFF_SHEATH_XLPE(c)
         Global.ElectricalOM.load_cables_other.load_cable_N2XCH(c)
         Global.ElectricalOM.load_cables_other.load_cable_Prysmian(c)
