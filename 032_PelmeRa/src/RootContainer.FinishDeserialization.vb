@@ -206,7 +206,7 @@ Partial Public Class RootContainer
         _tree_view.AllowMultiTreeSources = AllowMultiTreeSources
         If AllowMultiTreeSources Then
             Dim _ordered_atoms As List(Of CircuitOM) = Atoms.ToList
-            _ordered_atoms.Sort(AddressOf _ordered_hierarquic_cagetoms_from_roots)
+            _ordered_atoms.Sort(AddressOf _ordered_hierarquic_atoms_from_roots)
             For Each _main_atom In _ordered_atoms
                 ' Only single-source roots that are not yet in a tree view become top nodes, in
                 ' the order given by the comparison above.
