@@ -1448,7 +1448,7 @@ namespace vdxFcnv
                 MiviTro.Professional.vdObjects.vdDocument.OpenFlagsEnum prevOpenFlags = document.Openflags;
                 // Extra open flags are added only for the native read and are restored in finally,
                 // even if the reader throws.
-                document.Openflags = document.Openflags | (MiviTro.Professional.vdObjects.vdDocument.OpenFlagsEnum)1 | (MiviTro.Professional.vdObjects.vdDocument.OpenFlagsEnum)2;
+                document.Openflags = document.Openflags | MiviTro.Professional.vdObjects.vdDocument.OpenFlagsEnum.RecoverDublicateHandles | MiviTro.Professional.vdObjects.vdDocument.OpenFlagsEnum.RecoverTableNames;
                 // A page index of -1 is replaced by the global default page unless that default is
                 // -2 or lower.
                 if (pageindex == -1 && vdFileProperties.mDefaultPDFPage > -2)

@@ -668,7 +668,7 @@ namespace MiviTro.Professional.vdCollections
         /// </summary>
         public MiviTro.Professional.vdPrimaries.vdBlock AddFromFile(string FileName, bool redefine)
         {
-            return AddFromFile(FileName, redefine ?  vdDocument.MergeTablesFlags.Redefine : (vdDocument.MergeTablesFlags)0);
+            return AddFromFile(FileName, redefine ?  vdDocument.MergeTablesFlags.Redefine : vdDocument.MergeTablesFlags.KeepExisting);
         }
 
 
@@ -724,7 +724,7 @@ namespace MiviTro.Professional.vdCollections
         /// </summary>
         public vdBlock AddFromDocument(string BlockName, vdDocument document, bool redefine)
         {
-            return AddFromDocument(BlockName, document, redefine ? vdDocument.MergeTablesFlags.Redefine : (vdDocument.MergeTablesFlags)0);
+            return AddFromDocument(BlockName, document, redefine ? vdDocument.MergeTablesFlags.Redefine : vdDocument.MergeTablesFlags.KeepExisting);
         }
 
         public vdPrimaries.vdBlock AddFromDocument(string BlockName, vdDocument document, vdDocument.MergeTablesFlags mergeflags)

@@ -4234,7 +4234,7 @@ namespace MiviTro.Professional.vdFigures
 			vdEntities2.SetUnRegisterDocument(Document);
 			if (Document != null)
 			{
-				Document.PushMatchXproperties(exlodeHatch ? Document.MatchXproperties : (vdDocument.MatchXpropertiesFlag)1);
+				Document.PushMatchXproperties(exlodeHatch ? Document.MatchXproperties : vdDocument.MatchXpropertiesFlag.None);
 				Document.UndoHistory.PushEnable(bvalue: false);
 			}
 			if (!exlodeHatch || HatchProperties == null || HatchProperties.DrawBoundary)
