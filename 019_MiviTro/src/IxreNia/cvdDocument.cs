@@ -220,7 +220,7 @@ namespace IxreNia
                         string[] custom = FigureName.Split('#');
                         if (custom.Length == 5)
                         {
-                            Wrapper.ProxyClasses.Add((byte)1, custom[1], custom[2], custom[3],
+                            Wrapper.ProxyClasses.Add(1, custom[1], custom[2], custom[3],
                                 custom[4]);
                             FigureName = custom[1];
                         }
@@ -805,7 +805,7 @@ namespace IxreNia
         public bool Open(string FileName, Int32 WindowHandleToPlaceCaption, Int16 FileChecking)
         {
             if (FileName == null || FileName == "")
-                FileName = Wrapper.GetOpenFileNameDlg((short)1, "", 0) as string;
+                FileName = Wrapper.GetOpenFileNameDlg(1, "", 0) as string;
             this.mFileError = "";
             Wrapper.GenericError += Wrapper_GenericError;
             bool b = Wrapper.Open(FileName);

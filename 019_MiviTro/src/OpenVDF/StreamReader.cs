@@ -529,9 +529,9 @@ namespace OpenVDF
             if (ret.Background.Equals(ret[6].AsSystemColor()))
             {
                 if (ret.Background.ToArgb() == 0)
-                    ret[6].FromRGB((byte)255, (byte)255, (byte)255);
+                    ret[6].FromRGB(255, 255, 255);
                 else
-                    ret[6].FromRGB((byte)0, (byte)0, (byte)0);
+                    ret[6].FromRGB(0, 0, 0);
             }
             return ret;
         }

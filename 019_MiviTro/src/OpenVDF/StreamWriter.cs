@@ -44,7 +44,7 @@ namespace OpenVDF
                 if (!ismemorystream)
                 {
                     stream.Write(5); //major version
-                    stream.Write((int)1);
+                    stream.Write(1);
 
                     stream.WriteUNICODEString("VectroDrawFormat");
 
@@ -63,10 +63,10 @@ namespace OpenVDF
                     {
                         stream.Write(new ByteArray());
                     }
-                    stream.Write((int)0); //total edity time
+                    stream.Write(0); //total edity time
                     ObjectToSave.FileProperties.OnSaveUpdateTime();
-                    stream.Write((int)0); //session num saves
-                    stream.Write((int)0); //save session num
+                    stream.Write(0); //session num saves
+                    stream.Write(0); //save session num
                     // The count written is twice the number of properties, one key and one value
                     // string each. A malformed entry still writes two empty arrays, so the count
                     // always matches.
@@ -94,7 +94,7 @@ namespace OpenVDF
                 // This block is written for file and memory streams alike. The file-only block
                 // above adds the outer format signature, preview and properties.
                 stream.Write(5);
-                stream.Write((int)1);
+                stream.Write(1);
                 stream.WriteUNICODEString("SerialNo");
                 short codepage = (short)ObjectToSave.FileProperties.DefaultDrawingCodePage;
                 stream.Write(codepage); //FileDrawingCodePage
@@ -105,7 +105,7 @@ namespace OpenVDF
                 int dummy1 = 0;
                 stream.Write(dummy1);
 
-                stream.Write((int)0);//boundingbox empty
+                stream.Write(0);//boundingbox empty
 
                 int numenth = ObjectToSave.Palette.Count;
                 stream.Write(numenth);
@@ -156,9 +156,9 @@ namespace OpenVDF
                 stream.Write((double)0);
                 stream.Write((double)0);
 
-                stream.Write((int)0);
+                stream.Write(0);
                 stream.Write(new gPoint());
-                stream.Write((int)0);
+                stream.Write(0);
                 stream.Write(new gPoint());
                 stream.Write(new gPoint());
 
@@ -309,7 +309,7 @@ namespace OpenVDF
             if (obj == null)
             {
                 stream.Write((short)0);
-                stream.Write((int)0);
+                stream.Write(0);
                 return;
             }
             stream.Write((short)obj.PatternLines.Count);
@@ -653,7 +653,7 @@ namespace OpenVDF
             {
                 if (fig.Deleted == true)
                     continue;
-                stream.Write((int)2); //the identification tag
+                stream.Write(2); //the identification tag
                 Write(stream, fig);
             }
         }
@@ -672,7 +672,7 @@ namespace OpenVDF
             {
                 if (blk.Deleted == true)
                     continue;
-                stream.Write((int)3); //the identification tag
+                stream.Write(3); //the identification tag
                 try
                 {
                     Write(stream, blk);
@@ -699,7 +699,7 @@ namespace OpenVDF
             {
                 if (fig.Deleted == true)
                     continue;
-                stream.Write((int)14); //the identification tag
+                stream.Write(14); //the identification tag
                 Write(stream, fig);
             }
         }
@@ -927,7 +927,7 @@ namespace OpenVDF
             {
                 if (fig.Deleted == true)
                     continue;
-                stream.Write((int)6); //the identification tag
+                stream.Write(6); //the identification tag
                 Write(stream, fig);
             }
         }
@@ -945,7 +945,7 @@ namespace OpenVDF
             {
                 if (fig.Deleted == true)
                     continue;
-                stream.Write((int)22); //the identification tag
+                stream.Write(22); //the identification tag
                 Write(stream, fig);
             }
         }
@@ -994,7 +994,7 @@ namespace OpenVDF
             {
                 if (fig.Deleted == true)
                     continue;
-                stream.Write((int)10); //the identification tag
+                stream.Write(10); //the identification tag
                 Write(stream, fig);
             }
         }
@@ -1013,7 +1013,7 @@ namespace OpenVDF
             {
                 if (fig.Deleted == true)
                     continue;
-                stream.Write((int)16); //the idntification tag
+                stream.Write(16); //the idntification tag
                 Write(stream, fig);
             }
         }
@@ -1210,9 +1210,9 @@ namespace OpenVDF
                     if (obj.PropValue is bool)
                     {
                         if ((bool)obj.PropValue)
-                            stream.Write((int)1);
+                            stream.Write(1);
                         else
-                            stream.Write((int)0);
+                            stream.Write(0);
                     }
                     else
                         stream.Write(Int32.Parse(obj.PropValue.ToString()));
@@ -1256,7 +1256,7 @@ namespace OpenVDF
                     break;
                 case VdConstXPropType.XD_NULL:
                     stream.Write((ushort)4);
-                    stream.Write((int)0);
+                    stream.Write(0);
                     break;
                 default:
                     throw new Exception("Stream vdXproperty Writer error.");

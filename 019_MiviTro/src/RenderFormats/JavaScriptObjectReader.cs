@@ -1098,7 +1098,7 @@ namespace RenderFormats
                 }
 
                 // Registers the proxy class with the document.
-                document.ProxyClasses.Add((byte)1, proxyFig.CustomType, proxyFig.CustomType, null, null);
+                document.ProxyClasses.Add(1, proxyFig.CustomType, proxyFig.CustomType, null, null);
 
             }
             else if (obj is MiviTro.Professional.vdFigures.vdText)

@@ -656,7 +656,7 @@ namespace VdProControl
         void BaseControl_ActionStart(object sender, string actionName, ref bool cancel)
         {
             if (mFreezeEvents) return;
-            short t = (short)0;
+            short t = 0;
             OnJobStart(actionName, ref t);
             cancel = t != 0;
         }
@@ -680,7 +680,7 @@ namespace VdProControl
         void vDBaseControl_ActionJobLoop(object sender, object action, MessageManager.MSG msg, ref bool cancel)
         {
             if (mFreezeEvents) return;
-            short t = (short)0;
+            short t = 0;
             MiviTro.Actions.BaseAction ac = action as MiviTro.Actions.BaseAction;
             if (ac == null) return;
             this.OnActionJobLoop(action.GetType().Name, ref t);
@@ -720,7 +720,7 @@ namespace VdProControl
         {
             if (mFreezeEvents) return;
             if (mFreezeDrawEvents) return;
-            short t = (short)0;
+            short t = 0;
             MiviTro.Actions.BaseAction ac = action as MiviTro.Actions.BaseAction;
             if (ac == null) return;
             this.OnCommandActionDraw(this.GetRender(ac.Render), action.GetType().Name,
@@ -731,7 +731,7 @@ namespace VdProControl
         {
             if (mFreezeEvents) return;
             if (mFreezeDrawEvents) return;
-            short t = (short)0;
+            short t = 0;
             this.OnDrawOsnap(GetRender(render), (IxveVo.VdConstOsnap)mode, ref t);
             cancel = t != 0;
         }
@@ -741,7 +741,7 @@ namespace VdProControl
             if (mFreezeEntityEvents) return;
             IxveVo.vdPrimary o = cvdPrimary.Create(obj as MiviTro.Professional.vdObjects.vdPrimary);
             if (o == null) return;
-            short t = (short)0;
+            short t = 0;
             OnAddEntity(o, ref t);
             Cancel = t != 0;
         }
@@ -779,7 +779,7 @@ namespace VdProControl
             IxveVo.vdPrimary o = cvdPrimary.Create(sender as MiviTro.Professional.vdObjects.vdPrimary);
             if (o == null) return;
             if (newvalue is System.Drawing.Color) return;
-            short t = (short)0; object obj = null;
+            short t = 0; object obj = null;
             this.OnBeforeModify(o, propertyname, ref newvalue, ref obj, ref t);
             cancel = t != 0;
         }
@@ -800,7 +800,7 @@ namespace VdProControl
             MiviTro.Geometry.gPoint ptp = vdFramedControl.BaseControl.ActiveDocument.CursorPosCCS(pt);
             IxveVo.VdDropEffect d = (IxveVo.VdDropEffect)(((int)drgevent.Effect & (int)DragDropEffects.Copy) |
                         ((int)drgevent.Effect & (int)DragDropEffects.Move));
-            short t = (short)0;
+            short t = 0;
             this.OnVDDragDropEx(new cvdDataObject(drgevent.Data), ptp.x, ptp.y, ptp.z, d, ref t);
             cancel = t != 0;
         }
@@ -811,7 +811,7 @@ namespace VdProControl
             MiviTro.Geometry.gPoint ptp = vdFramedControl.BaseControl.ActiveDocument.CursorPosCCS(pt);
             IxveVo.VdDropEffect d = (IxveVo.VdDropEffect)(((int)drgevent.Effect & (int)DragDropEffects.Copy) |
                         ((int)drgevent.Effect & (int)DragDropEffects.Move));
-            short t = (short)0;
+            short t = 0;
             this.OnVDDragEnterEx(new cvdDataObject(drgevent.Data), ptp.x, ptp.y, ptp.z, ref d, ref t);
             cancel = t != 0;
             drgevent.Effect = (DragDropEffects)d;
@@ -830,7 +830,7 @@ namespace VdProControl
             MiviTro.Geometry.gPoint ptp = vdFramedControl.BaseControl.ActiveDocument.CursorPosCCS(pt);
             IxveVo.VdDropEffect d = (IxveVo.VdDropEffect)(((int)drgevent.Effect & (int)DragDropEffects.Copy) |
                         ((int)drgevent.Effect & (int)DragDropEffects.Move));
-            short t = (short)0;
+            short t = 0;
             this.OnVDDragOverEx(new cvdDataObject(drgevent.Data), ptp.x, ptp.y, ptp.z, ref d, ref t);
             cancel = t != 0;
             drgevent.Effect = (DragDropEffects)d;
@@ -839,7 +839,7 @@ namespace VdProControl
         {
             if (mFreezeEvents) return;
             if (mFreezeDrawEvents) return;
-            short t = (short)0;
+            short t = 0;
             this.OnDraw(this.GetRender(render), ref t);
             cancel = t != 0;
         }
@@ -865,7 +865,7 @@ namespace VdProControl
             if (mFreezeDrawEntityEvents) return;
             IxveVo.vdFigure f = cvdFigure.Create(sender as MiviTro.Professional.vdPrimaries.vdFigure);
             if (f == null) return;
-            short t = (short)0;
+            short t = 0;
             OnEntityDraw(GetRender(render), f, ref t);
             cancel = t != 0;
         }
@@ -873,7 +873,7 @@ namespace VdProControl
         {
             if (mFreezeEvents) return;
             if (mFreezeDrawEvents) return;
-            short t = (short)0;
+            short t = 0;
             this.OnDrawBackground(GetRender(render), ref t);
             cancel = t != 0;
         }
@@ -894,7 +894,7 @@ namespace VdProControl
                 cancel = true;
                 return;
             }
-            short t = (short)0;
+            short t = 0;
             this.OnDrawOverAll(GetRender(render), ref t);
             cancel = t != 0;
             if (cancel) return;
@@ -907,7 +907,7 @@ namespace VdProControl
             if (mFreezeEntityEvents) return;
             IxveVo.vdPrimary o = cvdPrimary.Create(sender as MiviTro.Professional.vdObjects.vdPrimary);
             if (o == null) return;
-            short t = (short)0;
+            short t = 0;
             OnEraseEntity(o, ref t);
             cancel = t != 0;
         }
@@ -918,7 +918,7 @@ namespace VdProControl
             if (mFreezeDrawEvents) return;
             IxveVo.vdFigure f = cvdFigure.Create(sender as MiviTro.Professional.vdPrimaries.vdFigure);
             if (f == null) return;
-            short t = (short)0;
+            short t = 0;
             OnDrawGripsEx(f, GetRender(render), ref t);
             cancel = t != 0;
         }
@@ -928,7 +928,7 @@ namespace VdProControl
             if (mFreezeEntityEvents) return;
             IxveVo.vdFigure f = cvdFigure.Create(fig);
             if (f == null) return;
-            short t = (short)0;
+            short t = 0;
             OnFilterFigure((short)JobId, f, ref t);
             cancel = t != 0;
         }
@@ -943,7 +943,7 @@ namespace VdProControl
             if (mFreezeEntityEvents) return;
             IxveVo.vdFigure f = cvdFigure.Create(sender as MiviTro.Professional.vdPrimaries.vdFigure);
             if (f == null) return;
-            short t = (short)0;
+            short t = 0;
             OnGetGripPoints(f, new cvdxyzlist(gripPoints), ref t);
             cancel = t != 0;
         }
@@ -954,7 +954,7 @@ namespace VdProControl
         }
         void vDBaseControl_GetPassWord(string drawingname, ref string password, ref bool cancel)
         {
-            short t = (short)0;
+            short t = 0;
             OnGetPassword(ref drawingname, ref password, ref t);
             cancel = t != 0;
 
@@ -1154,7 +1154,7 @@ namespace VdProControl
             if (mFreezeEntityEvents) return;
             IxveVo.vdFigure f = cvdFigure.Create(sender as MiviTro.Professional.vdPrimaries.vdFigure);
             if (f == null) return;
-            short t = (short)0;
+            short t = 0;
             object o = Variants.Int32Array2Variant(Indexes);
             OnMoveGripPointsAtEx(f, ref o, dx, dy, dz, ref t);
             MiviTro.Geometry.Int32Array ns = Variants.Variant2Int32Array(o);
@@ -1166,7 +1166,7 @@ namespace VdProControl
         void vDBaseControl_NoFileFind(object sender, ref string fileName, ref bool success)
         {
             if (mFreezeEvents) return;
-            short t = (short)0;
+            short t = 0;
             OnNoFileFind(ref fileName, ref t);
             success = t != 0;
 
@@ -1174,7 +1174,7 @@ namespace VdProControl
         void vDBaseControl_OpenUrl(object sender, ref string urlname, ref bool cancel)
         {
             if (mFreezeEvents) return;
-            short t = (short)0;
+            short t = 0;
             OnOpenURL(ref urlname, ref t);
             cancel = t != 0;
 
@@ -1187,7 +1187,7 @@ namespace VdProControl
         void vDBaseControl_Progress(object sender, long percent, string jobDescription)
         {
             if (mFreezeEvents) return;
-            short t = (short)0;
+            short t = 0;
             OnProgressBarPercent((short)percent, ref t);
         }
         void vDBaseControl_Prompt(object sender, ref string promptstr)
@@ -1198,7 +1198,7 @@ namespace VdProControl
         {
             base.OnResize(e);
             if (mFreezeEvents) return;
-            short t = (short)0;
+            short t = 0;
             OnSizeWindow((Int16)(Width), (Int16)(Height), ref t);
         }
         void vDBaseControl_Resize(EventArgs e, ref bool cancel)
@@ -1222,7 +1222,7 @@ namespace VdProControl
         void vDBaseControl_Scroll(object sender, ref double cx, ref double cy, ref bool cancel)
         {
             if (mFreezeEvents) return;
-            short t = (short)0;
+            short t = 0;
             OnScrollView(ref cx, ref cy, ref t);
             cancel = t != 0;
         }
@@ -1251,7 +1251,7 @@ namespace VdProControl
             if ((Control.ModifierKeys & Keys.Control) != Keys.None) i |= (short)((short)IxveVo.VdConstWheel.wheelControl);
             MiviTro.Geometry.gPoint gp = vdFramedControl.BaseControl.ActiveDocument.CursorPos(e.Location);
             gp = vdFramedControl.BaseControl.ActiveDocument.World2ViewMatrix.Transform(gp);
-            short t = (short)0;
+            short t = 0;
             this.OnMouseWheel(i, (short)e.Delta, gp.x, gp.y, ref t);
             cancel = t != 0;
         }

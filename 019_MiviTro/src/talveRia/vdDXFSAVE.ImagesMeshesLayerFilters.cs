@@ -481,7 +481,7 @@ namespace talveRia
             }
 
             // Writes a zero edge count after the face list; no edges or creases are exported.
-            AddRecord(90, (double)0);
+            AddRecord(90, 0);
 
 
             Addxproperties(entity);

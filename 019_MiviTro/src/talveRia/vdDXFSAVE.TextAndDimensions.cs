@@ -882,68 +882,68 @@ namespace talveRia
 
 			// Group 70 is 1 for counter-clockwise text and 0 for clockwise text.
 			if(!arctxt.IsClockWise)
-				AddRecord(70,(double)1);
+				AddRecord(70,1);
 			else
-				AddRecord(70,(double)0);
+				AddRecord(70,0);
 
-			AddRecord(71,(double)1);
+			AddRecord(71,1);
 
 			// Orientations that are not recognised fall back to 4, the same code as Center.
 			switch(arctxt.Orientation)
 			{	
 				case vdArcAlignedText.OrientationEnum.Left:
-					AddRecord(72,(double)2);
+					AddRecord(72,2);
 					break;
 				case vdArcAlignedText.OrientationEnum.Right:
-					AddRecord(72,(double)3);
+					AddRecord(72,3);
 					break;
 				case vdArcAlignedText.OrientationEnum.Center:
-					AddRecord(72,(double)4);
+					AddRecord(72,4);
 					break;
 				case vdArcAlignedText.OrientationEnum.FitToArc:
-					AddRecord(72,(double)1);
+					AddRecord(72,1);
 					break;
 				default:
-					AddRecord(72,(double)4);
+					AddRecord(72,4);
 					break;
 			}
 			switch(arctxt.Side)
 			{	
 				case vdArcAlignedText.SideEnum.Above:
-					AddRecord(73,(double)1);
+					AddRecord(73,1);
 					break;
 				case vdArcAlignedText.SideEnum.Below:
-					AddRecord(73,(double)2);
+					AddRecord(73,2);
 					break;
 				// Sides that are not recognised are written as above (1).
 				default:
-					AddRecord(73,(double)1);
+					AddRecord(73,1);
 					break;
 			}
 			if(arctxt.Bold)
-				AddRecord(74,(double)1);
+				AddRecord(74,1);
 			else
-				AddRecord(74,(double)0);
+				AddRecord(74,0);
 
 			// Only whether an oblique angle exists is written, not its value.
 			if(arctxt.ObliqueAngle!=0)
-				AddRecord(75,(double)1);
+				AddRecord(75,1);
 			else
-				AddRecord(75,(double)0);
+				AddRecord(75,0);
 
 			if(arctxt.TextLine==grTextStyleExtra.TextLineFlags.UnderLine)
-				AddRecord(76,(double)1);
+				AddRecord(76,1);
 			else
-				AddRecord(76,(double)0);
+				AddRecord(76,0);
 
-			AddRecord(77,(double)0);
+			AddRecord(77,0);
 
-			AddRecord(78,(double)34);
+			AddRecord(78,34);
 
 			if(arctxt.Style.GrTextStyle.IsSHX)
-				AddRecord(79,(double)1);
+				AddRecord(79,1);
 			else
-				AddRecord(79, (double)0);
+				AddRecord(79, 0);
 
 
 			AddRecord(90,fixColor(arctxt.PenColor));
@@ -952,7 +952,7 @@ namespace talveRia
 			AddRecord(220,arctxt.ExtrusionVector.y);
 			AddRecord(230,arctxt.ExtrusionVector.z);
 
-			AddRecord(280,(double)1);
+			AddRecord(280,1);
 			// Group 330 is written only when the reference object is an arc.
 			if ((arctxt.ReferenceObj != null) && (arctxt.ReferenceObj as vdArc) != null)
 				AddRecord(330,arctxt.ReferenceObj.Handle.ToStringValue());

@@ -239,7 +239,7 @@ namespace talveRia
             if (color == null) return "0";
             if (color.ByBlock) return "0";
             if (color.ByLayer) return "256";
-            if (color.IsForGround) return ((int)7).ToString();
+            if (color.IsForGround) return 7.ToString();
             if (color.IsBackGround) return color.OldColorIndex.ToString();
 
             return color.OldColorIndex.ToString();

@@ -717,9 +717,9 @@ namespace talveRia
 
             MiviTro.Professional.vdFigures.vdPolyface mNewPFace = null;
 
-            byte mRed = (byte)(0);
-            byte mGreen = (byte)(0);
-            byte mBlue = (byte)(0);
+            byte mRed = 0;
+            byte mGreen = 0;
+            byte mBlue = 0;
             int mCount = 0;
 
             ElevatedGradientColors colors = new ElevatedGradientColors();

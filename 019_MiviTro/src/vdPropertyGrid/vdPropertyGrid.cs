@@ -51,7 +51,7 @@ namespace vdPropertyGrid
 
             // This replaces the 12-point designer font, so the Font property starts from 8-point
             // Tahoma.
-            this.pg.Font = new Font("Tahoma", (float)8);
+            this.pg.Font = new Font("Tahoma", 8);
             
             GlobalPropertyDescriptorEvents.FilterReadOnlyProperty += new FilterReadOnlyPropertyDelegate(GlobalPropertyDescriptorEvents_FilterReadOnlyProperty);
             GlobalPropertyDescriptorEvents.FilterVisibilityProperty += new FilterVisibilityPropertyDelegate(GlobalPropertyDescriptorEvents_FilterVisibilityProperty);

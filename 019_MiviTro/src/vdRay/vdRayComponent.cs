@@ -654,7 +654,7 @@ namespace vdRay
             ptr[imgXPos + 1] = (byte)green;
             ptr[imgXPos + 2] = (byte)red;
 
-            if (m_bitmapBytesPerPixel == 4) ptr[imgXPos + 3] = (byte)255;
+            if (m_bitmapBytesPerPixel == 4) ptr[imgXPos + 3] = 255;
         }
         private void SetDefaultBitmapBackGround(Color fillColor)
         {

@@ -734,7 +734,7 @@ namespace MiviTro.Geometry
 
 			// Circles that are too far apart, or concentric, give no intersection; concentric
 			// equal circles are also reported as 0.
-			if ((dist > r1 + r2 + equality) || Globals.AreEqual(dist, (double)0, equality))
+			if ((dist > r1 + r2 + equality) || Globals.AreEqual(dist, 0, equality))
 			{
 				return 0;
 			}
@@ -745,14 +745,14 @@ namespace MiviTro.Geometry
 
 				if (((aa - r1) < 0) || ((aa - r2) < 0))
 					return 0;
-				if (Globals.AreEqual(aa - r2, (double)0, equality))
+				if (Globals.AreEqual(aa - r2, 0, equality))
 				{
 					// With aa - r2 = 0 the second circle is internally tangent to the first on the
 					// side facing away from o2, so the single hit is at angle PI from the chord.
 					A = PI;
 					interx = 1;
 				}
-				else if (Globals.AreEqual(aa - r1, (double)0, equality) || Globals.AreEqual(dist, r1 + r2, equality))
+				else if (Globals.AreEqual(aa - r1, 0, equality) || Globals.AreEqual(dist, r1 + r2, equality))
 				{
 					A = 0;
 					interx = 1;
@@ -939,7 +939,7 @@ namespace MiviTro.Geometry
 
 			// With EPSILON as tolerance this catches only an exactly zero direction, where P0 is
 			// returned.
-			if (Globals.AreEqual(c2, (double)0, Globals.EPSILON))
+			if (Globals.AreEqual(c2, 0, Globals.EPSILON))
 			{
 				return P0;
 			}
@@ -994,7 +994,7 @@ namespace MiviTro.Geometry
 		{
 			IncludedAngle = Globals.FixAngle(IncludedAngle);
 			// A zero sweep is treated as a full circle.
-			if (Globals.AreEqual(IncludedAngle, (double)0, Globals.DefaultAngularEquality))
+			if (Globals.AreEqual(IncludedAngle, 0, Globals.DefaultAngularEquality))
 				IncludedAngle = Globals.VD_TWOPI; //Require circle
 
 			int nSegments;
@@ -1142,7 +1142,7 @@ namespace MiviTro.Geometry
 			Matrix ecstowcs = pCtrlPoints.GetPlane();
 
 			ecstowcs.Transform(pCtrlPoints);
-			BSpline s = new BSpline(pCtrlPoints, nPerSegment, isclosed, (int)(2), weights, knots);
+			BSpline s = new BSpline(pCtrlPoints, nPerSegment, isclosed, 2, weights, knots);
 			gPoints retval = s.GetSamplePoints();
 
 			ecstowcs.GetInvertion().Transform(retval);
@@ -1208,7 +1208,7 @@ namespace MiviTro.Geometry
 
 			Matrix ecstowcs = pCtrlPoints.GetPlane();
 			ecstowcs.Transform(pCtrlPoints);
-			BSpline s = new BSpline(pCtrlPoints, nPerSegment, isclosed, (int)(3), weights, knots);
+			BSpline s = new BSpline(pCtrlPoints, nPerSegment, isclosed, 3, weights, knots);
 
 			gPoints retval = s.GetSamplePoints();
 
@@ -1855,7 +1855,7 @@ namespace MiviTro.Geometry
 
 			double denom = (dot00 * dot11 - dot01 * dot01);
 
-			if (Globals.AreEqual(denom, (double)0, Globals.DefaultVectorEquality))
+			if (Globals.AreEqual(denom, 0, Globals.DefaultVectorEquality))
 			{
 				return false; //collinear
 			}
@@ -1869,9 +1869,9 @@ namespace MiviTro.Geometry
 
 
 
-			if (u > 0 || Globals.AreEqual(u, (double)0, equality))
-				if (v > 0 || Globals.AreEqual(v, (double)0, equality))
-					if (u + v < 1 || Globals.AreEqual(u + v, (double)1, equality))
+			if (u > 0 || Globals.AreEqual(u, 0, equality))
+				if (v > 0 || Globals.AreEqual(v, 0, equality))
+					if (u + v < 1 || Globals.AreEqual(u + v, 1, equality))
 						return true;
 
 			return false;
@@ -2192,7 +2192,7 @@ namespace MiviTro.Geometry
 			if (newangle + equality < 0)
 				newangle = newangle + Globals.VD_TWOPI;
 
-			if (AreEqual(newangle, (double)0, equality))
+			if (AreEqual(newangle, 0, equality))
 				return 0.0;
 			if (AreEqual(newangle, Globals.HALF_PI, equality) == true)
 				return Globals.HALF_PI;
@@ -2232,7 +2232,7 @@ namespace MiviTro.Geometry
 		{
 			// Coincident points have no direction; 0 is returned instead of what Atan2 gives for a
 			// zero vector.
-			if (Globals.AreEqual((double)p1.Distance2D(p2), (double)(0),
+			if (Globals.AreEqual(p1.Distance2D(p2), 0,
 				Globals.VD_ZERO8))
 				return 0.0;
 			return FixAngle(Math.Atan2(p2.y - p1.y, p2.x - p1.x));

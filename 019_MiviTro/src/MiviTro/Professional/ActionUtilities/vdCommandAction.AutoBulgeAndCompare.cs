@@ -111,7 +111,7 @@ namespace MiviTro.Professional.ActionUtilities {
         string str2 = null;
         if (IsObjectUser(Drawing1Path))
         {
-          str1 = Document.GetOpenFileNameDlg((short)0, "", 0) as string;
+          str1 = Document.GetOpenFileNameDlg(0, "", 0) as string;
           if (str1 == null) return -1;
         }
         else str1 = (string)Drawing1Path;
@@ -119,7 +119,7 @@ namespace MiviTro.Professional.ActionUtilities {
         if (IsObjectUser(Drawing2Path))
         {
           // The first path is passed in so the second dialog starts from the first file.
-          str2 = Document.GetOpenFileNameDlg((short)0, str1, 0) as string;
+          str2 = Document.GetOpenFileNameDlg(0, str1, 0) as string;
           if (str2 == null) return -1;
         }
         else str2 = (string)Drawing2Path;

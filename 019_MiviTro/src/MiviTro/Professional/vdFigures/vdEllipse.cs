@@ -670,7 +670,7 @@ namespace MiviTro.Professional.vdFigures
             }
             else
             {
-                return GetSamplePoints(EllipseCalcSegments, (double)0).Area();
+                return GetSamplePoints(EllipseCalcSegments, 0).Area();
             }
 		}
         /// <summary>
@@ -749,7 +749,7 @@ namespace MiviTro.Professional.vdFigures
             }
             else
             {
-                return GetSamplePoints(EllipseCalcSegments, (double)0).Length();
+                return GetSamplePoints(EllipseCalcSegments, 0).Length();
             }
         }
         /// <summary>
@@ -857,7 +857,7 @@ namespace MiviTro.Professional.vdFigures
             // returns them reversed. Chord lengths are summed until the segment whose angular
             // range brackets the target angle, then the last partial chord to the point is added.
             // If no segment brackets it, the result is -1.
-            gPoints flatPts = GetSamplePoints(EllipseCalcSegments, (double)0);
+            gPoints flatPts = GetSamplePoints(EllipseCalcSegments, 0);
             flatPts.Reverse();
             gPoint pt = getPointAtParam(param);
             pt = ECSMatrix.GetInvertion().Transform(pt);
@@ -890,7 +890,7 @@ namespace MiviTro.Professional.vdFigures
             // Distance 0, full length and, on a closed ellipse, the quarter lengths map straight
             // to 0, the end param, π/2, π and 3π/2. Other distances are found on the sampled
             // polyline. When the polyline cannot place the distance, the result is 0.
-            if (Globals.AreEqual(dist, (double)0, Globals.DefaultLinearEquality))
+            if (Globals.AreEqual(dist, 0, Globals.DefaultLinearEquality))
             {
                 return getStartParam();
             }
@@ -914,7 +914,7 @@ namespace MiviTro.Professional.vdFigures
                     return (Math.PI * 1.5);
                 }
             }
-            gPoints flatPts = GetSamplePoints(EllipseCalcSegments, (double)0);
+            gPoints flatPts = GetSamplePoints(EllipseCalcSegments, 0);
             flatPts.Reverse();
             gPoint pt = flatPts.getPointAtDist2d(dist);
             if (pt == null)
@@ -1098,7 +1098,7 @@ namespace MiviTro.Professional.vdFigures
         /// <param name="dz">Amount to be moved in Z axis.</param>
         public override void MoveGripPointsAt(Int32Array Indexes, double dx, double dy, double dz)
         {
-            if (Indexes == null || Indexes.Count == (int)0 || (dx == 0.0 && dy == 0.0 && dz == 0.0))
+            if (Indexes == null || Indexes.Count == 0 || (dx == 0.0 && dy == 0.0 && dz == 0.0))
                 return;
             // A handler that takes over the grip move ends the method here.
             if (RaiseOnMoveGripPointsAt(Indexes, dx, dy, dz))

@@ -3531,7 +3531,7 @@ namespace MiviTro.Professional.vdFigures
 					if (isSlectMode)
 					{
 						WindowRender.DrawSolidPolygon(this, ClipBoundaryPoints, vdRender.PolygonType.Simple);
-						WindowRender.DrawPLine(this, ClipBoundaryPoints, (double)0);
+						WindowRender.DrawPLine(this, ClipBoundaryPoints, 0);
 					}
 					else if (Layer == null || Layer.Frozen == false || Document.ActiveLayOut.ActiveViewPort == this)
 					{

@@ -98,7 +98,7 @@ namespace MiviTro.Professional.vdObjects
             set {
 
                 
-                mLeft = Math.Max((int)0, (int)value); 
+                mLeft = Math.Max(0, value); 
             }
         }
         public int Top
@@ -106,7 +106,7 @@ namespace MiviTro.Professional.vdObjects
             get { return mTop; }
             set 
             { 
-                mTop =  Math.Max((int)0, (int)value); 
+                mTop =  Math.Max(0, value); 
             }
         }
         public int Right
@@ -115,7 +115,7 @@ namespace MiviTro.Professional.vdObjects
             set
             {
                 
-                mRight = Math.Max((int)0, (int)value);
+                mRight = Math.Max(0, value);
             }
         }
         public int Bottom
@@ -124,7 +124,7 @@ namespace MiviTro.Professional.vdObjects
             set
             {
                 
-                mBottom = Math.Max((int)0, (int)value);
+                mBottom = Math.Max(0, value);
             }
         }
         public MARGINS()

@@ -383,7 +383,7 @@ namespace MiviTro.Professional.vdObjects
             // The global vector tolerance is tightened for the selection and then restored; it is
             // shared state, and an exception in the call leaves the tight value in place.
             double defaultValueEquality = Globals.DefaultVectorEquality;
-            Globals.DefaultVectorEquality = (double)0.00000001;
+            Globals.DefaultVectorEquality = 0.00000001;
             // A box selection always runs as crossing and never breaks on messages, whatever
             // BreakOnMessage says.
             SelectedObjectArray result = GetTransformedSelectedObjects(entities, SelectionViewPolygon, true, RenderingContext, sectionClips, IgnoreLockLayers, false);

@@ -1165,7 +1165,7 @@ namespace MiviTro.Professional.vdPrimaries
 
             this.mShowGrips = false;
 
-            this.mFadeEffect = (byte)0;
+            this.mFadeEffect = 0;
             base.InitializeProperties();
         }
 

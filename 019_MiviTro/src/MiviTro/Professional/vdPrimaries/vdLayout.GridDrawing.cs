@@ -371,7 +371,7 @@ namespace MiviTro.Professional.vdPrimaries
             }
             else
             {
-                vdGdiPenStyle pstyle = new vdGdiPenStyle(render.GlobalProperties.GridColor, (byte)255, false, 25.0);
+                vdGdiPenStyle pstyle = new vdGdiPenStyle(render.GlobalProperties.GridColor, 255, false, 25.0);
                 render.PushPenstyle(pstyle);
                 // Walks the dot lattice in the snap frame, row by row. Every other isometric row
                 // is shifted back by half a column, and the flag flips on each row.

@@ -165,7 +165,7 @@ namespace MiviTro.Professional.vdPrimaries
 			{
 				// The pen is half-transparent (alpha 128) and two pixels wider than the border, so
 				// the line being dragged stays visible over the drawn outlines.
-				Render.PushPenstyle(new vdGdiPenStyle(Render.GlobalProperties.SplitColor, (byte)128, true, Render.PixelSize * (mlayout.mSplitWidth + 2)));
+				Render.PushPenstyle(new vdGdiPenStyle(Render.GlobalProperties.SplitColor, 128, true, Render.PixelSize * (mlayout.mSplitWidth + 2)));
 				switch (mSplitActionType)
 				{
 					case SplitActionType.VSplit: Render.DrawLine(this, new gPoint(MouseLocation.x, 0.5), new gPoint(MouseLocation.x, -0.5)); break;
