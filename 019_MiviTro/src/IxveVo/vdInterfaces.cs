@@ -20,45 +20,45 @@ namespace IxveVo
 		/// <summary>
 		///  Object Wrapper if the object is wrapped <p/>
 		/// </summary>
-		[DispId((int)6010)]
+		[DispId(6010)]
 		object WrapperObject
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)6010)]
+			[DispId(6010)]
 			[return: MarshalAs(UnmanagedType.IDispatch)]
 			get;
 		}
 		/// <summary>
 		///  internal function - returns pointer to this object <p/>
 		/// </summary>
-		[DispId((int)5000)]
+		[DispId(5000)]
 		int objectptr
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
 			[TypeLibFunc((short)64)]
-			[DispId((int)5000)]
+			[DispId(5000)]
 			get;
 		}
 		/// <summary>
 		///  Label of the object <p/>
 		/// </summary>
-		[DispId((int)1)]
+		[DispId(1)]
 		string Label
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)1)]
+			[DispId(1)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)1)]
+			[DispId(1)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -66,44 +66,44 @@ namespace IxveVo
 		/// <summary>
 		///  The type of the object (CIRCLE, ARC, TEXT...etc). <p/>
 		/// </summary>
-		[DispId((int)7)]
+		[DispId(7)]
 		string Type
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)7)]
+			[DispId(7)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 		}
 		/// <summary>
 		///  The unique ID of the object <p/>
 		/// </summary>
-		[DispId((int)8)]
+		[DispId(8)]
 		int ID
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)8)]
+			[DispId(8)]
 			get;
 		}
 		/// <summary>
 		///  The database handle of the object <p/>
 		/// </summary>
-		[DispId((int)54)]
+		[DispId(54)]
 		string Handle
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)54)]
+			[DispId(54)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)54)]
+			[DispId(54)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -113,67 +113,67 @@ namespace IxveVo
 		/// Each DispId must match the id the component publishes for that member. A wrong number
 		/// calls a different member, or fails, when the call is dispatched by id.
 		/// </summary>
-		[DispId((int)12)]
+		[DispId(12)]
 		void Update();
 
-		[DispId((int)13)]
+		[DispId(13)]
 		void Erase();
 
 		/// <summary>
 		/// The result is typed as vdPrimary rather than vdText. A caller that needs the text
 		/// members must cast the copy and handle a failed cast.
 		/// </summary>
-		[DispId((int)14)]
+		[DispId(14)]
 		[return: MarshalAs(UnmanagedType.Interface)]
 		vdPrimary Copy();
 
 		/// <summary>
 		///  Extended properties of the object <p/>
 		/// </summary>
-		[DispId((int)100)]
+		[DispId(100)]
 		vdXProperties XProperties
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)100)]
+			[DispId(100)]
 			[return: MarshalAs(UnmanagedType.Interface)]
 			get;
 		}
 		/// <summary>
 		///  Returns true if the object has been deleted - but not yet erased from memory. <p/>
 		/// </summary>
-		[DispId((int)4096)]
+		[DispId(4096)]
 		bool Deleted
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)4096)]
+			[DispId(4096)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)4096)]
+			[DispId(4096)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Layer name of the object <p/>
 		/// </summary>
-		[DispId((int)2)]
+		[DispId(2)]
 		string LayerName
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)2)]
+			[DispId(2)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)2)]
+			[DispId(2)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -181,103 +181,103 @@ namespace IxveVo
 		/// <summary>
 		///  Highlight state of the object <p/>
 		/// </summary>
-		[DispId((int)3)]
+		[DispId(3)]
 		VdConstHighLight HighLight
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)3)]
+			[DispId(3)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)3)]
+			[DispId(3)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Pen color of the object <p/>
 		/// </summary>
-		[DispId((int)4)]
+		[DispId(4)]
 		vdColor PenColor
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)4)]
+			[DispId(4)]
 			[return: MarshalAs(UnmanagedType.Interface)]
 			get;
 		}
 		/// <summary>
 		///  Pen style of the object <p/>
 		/// </summary>
-		[DispId((int)5)]
+		[DispId(5)]
 		VdConstPen PenStyle
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)5)]
+			[DispId(5)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)5)]
+			[DispId(5)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Pen width of the object <p/>
 		/// </summary>
-		[DispId((int)6)]
+		[DispId(6)]
 		double PenWidth
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)6)]
+			[DispId(6)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)6)]
+			[DispId(6)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Returns true if the object is visible on screen <p/>
 		/// </summary>
-		[DispId((int)9)]
+		[DispId(9)]
 		bool VisibleOnScreen
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)9)]
+			[DispId(9)]
 			get;
 		}
 		/// <summary>
 		///  Returns true if the object is visible <p/>
 		/// </summary>
-		[DispId((int)10)]
+		[DispId(10)]
 		bool Visible
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)10)]
+			[DispId(10)]
 			get;
 		}
 
-		[DispId((int)11)]
+		[DispId(11)]
 		void Invalidate();
 
 		/// <summary>
 		/// The box comes back as a VARIANT. Its layout is defined by the component, so callers must
 		/// unpack it and check it rather than assume a shape.
 		/// </summary>
-		[DispId((int)15)]
+		[DispId(15)]
 		[return: MarshalAs(UnmanagedType.Struct)]
 		object GetBoundingBox();
 
@@ -285,28 +285,28 @@ namespace IxveVo
 		/// Both points travel as VARIANTs, so any value the component accepts as a point can be
 		/// passed. The compiler does not check the shape of these arguments.
 		/// </summary>
-		[DispId((int)16)]
+		[DispId(16)]
 		void Move([In] [MarshalAs(UnmanagedType.Struct)] object FromPoint, [In] [MarshalAs(UnmanagedType.Struct)] object ToPoint);
 
 		/// <summary>
 		/// The base point is a VARIANT. The angle units are the component's own, and no conversion
 		/// is done here.
 		/// </summary>
-		[DispId((int)17)]
+		[DispId(17)]
 		void Rotate([In] [MarshalAs(UnmanagedType.Struct)] object BasePoint, [In] double RotAngle);
 
 		/// <summary>
 		/// ScaleEntity has the same signature but a different id (120). The two ids must not be
 		/// swapped.
 		/// </summary>
-		[DispId((int)18)]
+		[DispId(18)]
 		void Scale([In] [MarshalAs(UnmanagedType.Struct)] object BasePoint, [In] double ScaleFactor);
 
 		/// <summary>
 		/// The other entity is passed as a vdFigure interface pointer. The intersection points
 		/// return as a single VARIANT, which may hold no points.
 		/// </summary>
-		[DispId((int)19)]
+		[DispId(19)]
 		[return: MarshalAs(UnmanagedType.Struct)]
 		object IntersectWith([In] [MarshalAs(UnmanagedType.Interface)] vdFigure pEntity, [In] VdConstInters intersectOption);
 
@@ -315,44 +315,44 @@ namespace IxveVo
 		/// passed, so read both again after the call. The bool result reports whether the break
 		/// took place.
 		/// </summary>
-		[DispId((int)4031)]
+		[DispId(4031)]
 		bool Break([In] [MarshalAs(UnmanagedType.Struct)] object p1, [In] [MarshalAs(UnmanagedType.Struct)] object p2, [In] [Out] [MarshalAs(UnmanagedType.Interface)] ref vdFigure thisEntity, [In] [Out] [MarshalAs(UnmanagedType.Interface)] ref vdFigure newEntity);
 
 		/// <summary>
 		/// This is a separate dispatch member from Scale (id 18), although both take a base point
 		/// and a factor.
 		/// </summary>
-		[DispId((int)120)]
+		[DispId(120)]
 		void ScaleEntity([In] [MarshalAs(UnmanagedType.Struct)] object BasePoint, [In] double ScaleFactor);
 
 		/// <summary>
 		///  Show the grips of the object <p/>
 		/// </summary>
-		[DispId((int)50)]
+		[DispId(50)]
 		bool ShowGrips
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)50)]
+			[DispId(50)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)50)]
+			[DispId(50)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Grip points of the object <p/>
 		/// </summary>
-		[DispId((int)51)]
+		[DispId(51)]
 		object Grips
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)51)]
+			[DispId(51)]
 			[return: MarshalAs(UnmanagedType.Struct)]
 			get;
 		}
@@ -361,74 +361,74 @@ namespace IxveVo
 		/// This differs from ShowGrips (id 50), which is a property. This call asks the component
 		/// to draw the grips.
 		/// </summary>
-		[DispId((int)52)]
+		[DispId(52)]
 		void DrawGrips();
 
 		/// <summary>
 		/// Indexes is a VARIANT that selects the grips to move. dz defaults to 0, so a call with
 		/// two offsets moves the grips only in the plane.
 		/// </summary>
-		[DispId((int)53)]
+		[DispId(53)]
 		void MoveGripPointsAt([In] [MarshalAs(UnmanagedType.Struct)] object Indexes, [In] double dx, [In] double dy, [In] double dz = 0d);
 
 		/// <summary>
 		///  Thickness of the object <p/>
 		/// </summary>
-		[DispId((int)55)]
+		[DispId(55)]
 		double Thickness
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)55)]
+			[DispId(55)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)55)]
+			[DispId(55)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Area of the object <p/>
 		/// </summary>
-		[DispId((int)56)]
+		[DispId(56)]
 		double Area
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)56)]
+			[DispId(56)]
 			get;
 		}
 		/// <summary>
 		///  Length of the object <p/>
 		/// </summary>
-		[DispId((int)57)]
+		[DispId(57)]
 		double Length
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)57)]
+			[DispId(57)]
 			get;
 		}
 		/// <summary>
 		///  URL of the object <p/>
 		/// </summary>
-		[DispId((int)58)]
+		[DispId(58)]
 		string URL
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)58)]
+			[DispId(58)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)58)]
+			[DispId(58)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -436,19 +436,19 @@ namespace IxveVo
 		/// <summary>
 		///  Tooltip of the object <p/>
 		/// </summary>
-		[DispId((int)59)]
+		[DispId(59)]
 		string ToolTip
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)59)]
+			[DispId(59)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)59)]
+			[DispId(59)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -456,13 +456,13 @@ namespace IxveVo
 		/// <summary>
 		///  Layer of the object <p/>
 		/// </summary>
-		[DispId((int)60)]
+		[DispId(60)]
 		vdLayer LayerEntity
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)60)]
+			[DispId(60)]
 			[return: MarshalAs(UnmanagedType.Interface)]
 			get;
 		}
@@ -470,62 +470,62 @@ namespace IxveVo
 		/// <summary>
 		/// By default KeepEntity is false. The exploded parts come back in one VARIANT.
 		/// </summary>
-		[DispId((int)4030)]
+		[DispId(4030)]
 		[return: MarshalAs(UnmanagedType.Struct)]
 		object Explode([In] bool KeepEntity = false);
 
 		/// <summary>
 		///  Line type scale of the object <p/>
 		/// </summary>
-		[DispId((int)1000)]
+		[DispId(1000)]
 		double LineTypeScale
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)1000)]
+			[DispId(1000)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)1000)]
+			[DispId(1000)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Line weight of the object <p/>
 		/// </summary>
-		[DispId((int)1001)]
+		[DispId(1001)]
 		VdConstLineWeight LineWeight
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)1001)]
+			[DispId(1001)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)1001)]
+			[DispId(1001)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Extrusion vector of the object <p/>
 		/// </summary>
-		[DispId((int)340)]
+		[DispId(340)]
 		object ExtrusionVector
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)340)]
+			[DispId(340)]
 			[return: MarshalAs(UnmanagedType.Struct)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)340)]
+			[DispId(340)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.Struct)]
 			set;
@@ -535,14 +535,14 @@ namespace IxveVo
 		/// The matrix is passed as an interface pointer, not a VARIANT. It must be a vdmatrix from
 		/// the same component.
 		/// </summary>
-		[DispId((int)341)]
+		[DispId(341)]
 		void Transformby([In] [MarshalAs(UnmanagedType.Interface)] vdmatrix mat);
 
 		/// <summary>
 		/// The points come back in a VARIANT. The number of points depends on both the curve
 		/// resolution and the pixel size passed in.
 		/// </summary>
-		[DispId((int)5007)]
+		[DispId(5007)]
 		[return: MarshalAs(UnmanagedType.Struct)]
 		object GetSamplePoints([In] int CurveResolution, [In] double PixelSize);
 
@@ -550,26 +550,26 @@ namespace IxveVo
 		/// The segment count is passed through unchanged. Callers must choose it, because no
 		/// default is given.
 		/// </summary>
-		[DispId((int)5105)]
+		[DispId(5105)]
 		[return: MarshalAs(UnmanagedType.Interface)]
 		vdPolyface GetPolyFace([In] int numCurveSegmnets);
 
 		/// <summary>
 		///  Insertion point of the text <p/>
 		/// </summary>
-		[DispId((int)20)]
+		[DispId(20)]
 		object InsertionPoint
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)20)]
+			[DispId(20)]
 			[return: MarshalAs(UnmanagedType.Struct)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)20)]
+			[DispId(20)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.Struct)]
 			set;
@@ -577,55 +577,55 @@ namespace IxveVo
 		/// <summary>
 		///  Text height <p/>
 		/// </summary>
-		[DispId((int)21)]
+		[DispId(21)]
 		double Height
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)21)]
+			[DispId(21)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)21)]
+			[DispId(21)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Rotation of the text <p/>
 		/// </summary>
-		[DispId((int)22)]
+		[DispId(22)]
 		double Rotation
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)22)]
+			[DispId(22)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)22)]
+			[DispId(22)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Textstyle name of the text <p/>
 		/// </summary>
-		[DispId((int)23)]
+		[DispId(23)]
 		string StyleName
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)23)]
+			[DispId(23)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)23)]
+			[DispId(23)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -633,19 +633,19 @@ namespace IxveVo
 		/// <summary>
 		///  Text string <p/>
 		/// </summary>
-		[DispId((int)24)]
+		[DispId(24)]
 		string TextString
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)24)]
+			[DispId(24)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)24)]
+			[DispId(24)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -653,36 +653,36 @@ namespace IxveVo
 		/// <summary>
 		///  Vertical justification of the text <p/>
 		/// </summary>
-		[DispId((int)25)]
+		[DispId(25)]
 		VdConstVerJust VerJustify
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)25)]
+			[DispId(25)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)25)]
+			[DispId(25)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Horizontal justification of the text <p/>
 		/// </summary>
-		[DispId((int)26)]
+		[DispId(26)]
 		VdConstHorJust HorJustify
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)26)]
+			[DispId(26)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)26)]
+			[DispId(26)]
 			[param: In]
 			set;
 		}
@@ -691,62 +691,62 @@ namespace IxveVo
 		/// The text box is a VARIANT distinct from GetBoundingBox (id 15). The two ids must stay
 		/// separate.
 		/// </summary>
-		[DispId((int)27)]
+		[DispId(27)]
 		[return: MarshalAs(UnmanagedType.Struct)]
 		object GetTextBox();
 
 		/// <summary>
 		///  Textstyle flags of the text <p/>
 		/// </summary>
-		[DispId((int)3782)]
+		[DispId(3782)]
 		VdConstTextstyleFlag flag
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)3782)]
+			[DispId(3782)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)3782)]
+			[DispId(3782)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Width factor of the text <p/>
 		/// </summary>
-		[DispId((int)3783)]
+		[DispId(3783)]
 		double WidthFactor
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)3783)]
+			[DispId(3783)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)3783)]
+			[DispId(3783)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Alignment point of the text <p/>
 		/// </summary>
-		[DispId((int)3784)]
+		[DispId(3784)]
 		object AlignmentPoint
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)3784)]
+			[DispId(3784)]
 			[return: MarshalAs(UnmanagedType.Struct)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)3784)]
+			[DispId(3784)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.Struct)]
 			set;
@@ -754,13 +754,13 @@ namespace IxveVo
 		/// <summary>
 		///  Type name of the object <p/>
 		/// </summary>
-		[DispId((int)6017)]
+		[DispId(6017)]
 		string ObjectType
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)6017)]
+			[DispId(6017)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 		}
@@ -782,45 +782,45 @@ namespace IxveVo
 		/// <summary>
 		///  Object Wrapper if the object is wrapped <p/>
 		/// </summary>
-		[DispId((int)6010)]
+		[DispId(6010)]
 		object WrapperObject
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)6010)]
+			[DispId(6010)]
 			[return: MarshalAs(UnmanagedType.IDispatch)]
 			get;
 		}
 		/// <summary>
 		///  internal function - returns pointer to this object <p/>
 		/// </summary>
-		[DispId((int)5000)]
+		[DispId(5000)]
 		int objectptr
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
 			[TypeLibFunc((short)64)]
-			[DispId((int)5000)]
+			[DispId(5000)]
 			get;
 		}
 		/// <summary>
 		///  Label of the object <p/>
 		/// </summary>
-		[DispId((int)1)]
+		[DispId(1)]
 		string Label
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)1)]
+			[DispId(1)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)1)]
+			[DispId(1)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -828,44 +828,44 @@ namespace IxveVo
 		/// <summary>
 		///  The type of the object (CIRCLE, ARC, TEXT...etc). <p/>
 		/// </summary>
-		[DispId((int)7)]
+		[DispId(7)]
 		string Type
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)7)]
+			[DispId(7)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 		}
 		/// <summary>
 		///  The unique ID of the object <p/>
 		/// </summary>
-		[DispId((int)8)]
+		[DispId(8)]
 		int ID
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)8)]
+			[DispId(8)]
 			get;
 		}
 		/// <summary>
 		///  The database handle of the object <p/>
 		/// </summary>
-		[DispId((int)54)]
+		[DispId(54)]
 		string Handle
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)54)]
+			[DispId(54)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)54)]
+			[DispId(54)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -874,67 +874,67 @@ namespace IxveVo
 		/// <summary>
 		/// The id matches Update on vdText. Both types answer to the same number for this call.
 		/// </summary>
-		[DispId((int)12)]
+		[DispId(12)]
 		void Update();
 
-		[DispId((int)13)]
+		[DispId(13)]
 		void Erase();
 
 		/// <summary>
 		/// As on vdText, the copy comes back typed as vdPrimary. It must be cast before any
 		/// textstyle member is used on it.
 		/// </summary>
-		[DispId((int)14)]
+		[DispId(14)]
 		[return: MarshalAs(UnmanagedType.Interface)]
 		vdPrimary Copy();
 
 		/// <summary>
 		///  Extended properties of the object <p/>
 		/// </summary>
-		[DispId((int)100)]
+		[DispId(100)]
 		vdXProperties XProperties
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)100)]
+			[DispId(100)]
 			[return: MarshalAs(UnmanagedType.Interface)]
 			get;
 		}
 		/// <summary>
 		///  Returns true if the object has been deleted - but not yet erased from memory. <p/>
 		/// </summary>
-		[DispId((int)4096)]
+		[DispId(4096)]
 		bool Deleted
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)4096)]
+			[DispId(4096)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)4096)]
+			[DispId(4096)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Object textstyle Fontfile name <p/>
 		/// </summary>
-		[DispId((int)15)]
+		[DispId(15)]
 		string FontFile
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)15)]
+			[DispId(15)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)15)]
+			[DispId(15)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -942,19 +942,19 @@ namespace IxveVo
 		/// <summary>
 		///  Name of the textstyle <p/>
 		/// </summary>
-		[DispId((int)16)]
+		[DispId(16)]
 		string StyleName
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)16)]
+			[DispId(16)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)16)]
+			[DispId(16)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -962,55 +962,55 @@ namespace IxveVo
 		/// <summary>
 		///  Text height <p/>
 		/// </summary>
-		[DispId((int)17)]
+		[DispId(17)]
 		double Height
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)17)]
+			[DispId(17)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)17)]
+			[DispId(17)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Extra information of the textstyle <p/>
 		/// </summary>
-		[DispId((int)19)]
+		[DispId(19)]
 		short Extra
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)19)]
+			[DispId(19)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)19)]
+			[DispId(19)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Object textstyle Bigfontfile name <p/>
 		/// </summary>
-		[DispId((int)3781)]
+		[DispId(3781)]
 		string BigFontFile
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)3781)]
+			[DispId(3781)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)3781)]
+			[DispId(3781)]
 			[param: In]
 			[param: MarshalAs(UnmanagedType.BStr)]
 			set;
@@ -1018,62 +1018,62 @@ namespace IxveVo
 		/// <summary>
 		///  Textstyle flags <p/>
 		/// </summary>
-		[DispId((int)3782)]
+		[DispId(3782)]
 		VdConstTextstyleFlag flag
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)3782)]
+			[DispId(3782)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)3782)]
+			[DispId(3782)]
 			[param: In]
 			set;
 		}
 		/// <summary>
 		///  Full name of the font <p/>
 		/// </summary>
-		[DispId((int)5086)]
+		[DispId(5086)]
 		string FontFullName
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)5086)]
+			[DispId(5086)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 		}
 		/// <summary>
 		///  Type name of the object <p/>
 		/// </summary>
-		[DispId((int)6017)]
+		[DispId(6017)]
 		string ObjectType
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)6017)]
+			[DispId(6017)]
 			[return: MarshalAs(UnmanagedType.BStr)]
 			get;
 		}
 		/// <summary>
 		///  Width factor of the textstyle <p/>
 		/// </summary>
-		[DispId((int)3783)]
+		[DispId(3783)]
 		double WidthFactor
 		{
 			/// <summary>
 			///  Getter
 			/// </summary>
-			[DispId((int)3783)]
+			[DispId(3783)]
 			get;
 			/// <summary>
 			/// Setter
 			/// </summary>
-			[DispId((int)3783)]
+			[DispId(3783)]
 			[param: In]
 			set;
 		}
