@@ -804,7 +804,7 @@ namespace OpenVDF
             // written next must match the number of records that follow, so it is taken from the
             // reduced list and not from obj.
             getSupportedEntities(stream, obj, ref others);
-            stream.Write((int)others.Count);
+            stream.Write(others.Count);
             foreach (vdFigure fig in others)
             {
                 ObjectCode oc = FigureCode(stream, fig);
@@ -1191,7 +1191,7 @@ namespace OpenVDF
 
         public static void Write(vdfWriter stream, vdXProperty obj)
         {
-            stream.Write((int)obj.Name.Length);
+            stream.Write(obj.Name.Length);
             stream.WriteAnsiString(obj.Name, obj.Name.Length);
             VdConstXPropType datatype = getXpropType(obj);
             // A null value type is recorded as an integer with value 0.
@@ -1706,7 +1706,7 @@ namespace OpenVDF
             // A viewport with no clip object writes an empty handle.
             Write(stream, obj.ClipObj != null ? obj.ClipObj.Handle : new vdHandle());
 
-            stream.Write((int)obj.FrozenLayerList.Count);
+            stream.Write(obj.FrozenLayerList.Count);
             foreach (string layername in obj.FrozenLayerList)
             {
                 stream.WriteUNICODEString(layername);

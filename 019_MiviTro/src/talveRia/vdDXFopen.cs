@@ -955,8 +955,8 @@ namespace talveRia
                                 long tif = long.Parse(arec.ValueStr);
                                 // Bit 0x2000000 of the 1071 value marks bold and bit 0x1000000
                                 // marks italic.
-                                if ((tif & (long)0x2000000L) == 0x2000000L) aStyle.Extra.Bold = true;
-                                if ((tif & (long)0x1000000L) == 0x1000000L) aStyle.Extra.IsItalic = true;
+                                if ((tif & 0x2000000L) == 0x2000000L) aStyle.Extra.Bold = true;
+                                if ((tif & 0x1000000L) == 0x1000000L) aStyle.Extra.IsItalic = true;
                             }
                             break;
                         #endregion

@@ -830,7 +830,7 @@ namespace MiviTro.Geometry
  				double eccent= (1 - ellipsoid.eccent);
 				// This is e1 = (1-sqrt(1-e²))/(1+sqrt(1-e²)) used by the footpoint latitude
 				// series, despite the variable name.
-				double eccPrimeSquared = (1-(double)Math.Sqrt((double)(1-eccent)))/(1+(double)Math.Sqrt((double)(1-eccent)));
+				double eccPrimeSquared = (1-Math.Sqrt(1-eccent))/(1+Math.Sqrt(1-eccent));
 				double UTMEasting = pos.Easting;
 				double UTMNorthing = pos.Northing;
 				double axis = ellipsoid.axis;

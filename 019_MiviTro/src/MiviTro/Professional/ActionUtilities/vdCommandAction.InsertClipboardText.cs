@@ -744,7 +744,7 @@ namespace MiviTro.Professional.ActionUtilities
                     // header, and the clipboard DIB format starts at the bitmap info header that
                     // follows, so the header is skipped. For example, a 1,000-byte array becomes a
                     // 986-byte stream that starts at offset 14.
-                    memoryBitmapStream = new MemoryStream(arr, 14, (int)arr.Length - 14);
+                    memoryBitmapStream = new MemoryStream(arr, 14, arr.Length - 14);
                     oDataObject.SetData(DataFormats.Dib, memoryBitmapStream);
                     Clipboard.SetDataObject(oDataObject);
                     if (Document != null)
