@@ -55,7 +55,7 @@ Public Class CurveEditor
         ActiveDoc.EnableAutoGripOn = True
         ActiveDoc.Palette.Background = Color.Gray
         ActiveDoc.OsnapModePreserve = True
-        ActiveDoc.OsnapCrossPointsAddvalue = CType(0, OsnapPoints.OsnapCrossPointsAddenum)
+        ActiveDoc.OsnapCrossPointsAddvalue = OsnapPoints.OsnapCrossPointsAddenum.NONE
         ActiveDoc.GlobalRenderProperties.OsnapColor = Color.Black
         ActiveDoc.GlobalRenderProperties.ShowGripsOnActions = False
         ' The chart bound boxes are filled before any chart exists, so their TextChanged handler
@@ -614,7 +614,7 @@ Public Class CurveEditor
             If ToolStripButtonOBsectSnaps.Checked Then
                 ActiveDoc.osnapMode = 112
             Else
-                ActiveDoc.osnapMode = 0
+                ActiveDoc.osnapMode = OsnapMode.NONE
             End If
         End If
 

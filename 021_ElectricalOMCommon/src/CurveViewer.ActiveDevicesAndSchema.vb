@@ -299,11 +299,11 @@ Partial Public Class CurveViewer
         pdSettings.Width = pdv.SplitContainer1.Panel2.Width - 10
 
         _ActiveDoc = BaseControl.ActiveDocument
-        _ActiveDoc.FileProperties.DefaultDrawingCodePage = CType(32, grTextStyle.VdConstCodePage)
+        _ActiveDoc.FileProperties.DefaultDrawingCodePage = grTextStyle.VdConstCodePage.ansi_1253
         ActiveDoc.UndoHistory.PushEnable(False)
         ActiveDoc.ShowUCSAxis = False
         ' A zero value clears every selection-preview flag.
-        ActiveDoc.GlobalRenderProperties.SelectionPreview = CType(0, vdRenderGlobalProperties.SelectionPreviewFlags)
+        ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.OFF
 
         BaseControl.SetCustomMousePointer(Cursors.Default)
         BaseControl.ActiveDocument.EnableAutoGripOn = False

@@ -52,8 +52,8 @@ Partial Public Class CurveViewer
         Dim ttl As vdText = If(tit.Length > 0, New vdText(ActiveDoc, tit, New gPoint(mx, my + tgap / 2), MarkTextHeight), Nothing)
         For Each t As vdText In New vdText() {txt, ttl}
             If t Is Nothing Then Continue For
-            t.HorJustify = CType(6, VdConstHorJust)
-            t.VerJustify = CType(100, VdConstVerJust)
+            t.HorJustify = VdConstHorJust.VdTextHorCenter
+            t.VerJustify = VdConstVerJust.VdTextVerCen
             t.PenColor.SystemColor = col
             t.Update()
         Next

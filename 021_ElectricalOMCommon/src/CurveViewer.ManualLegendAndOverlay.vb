@@ -234,7 +234,7 @@ Partial Public Class CurveViewer
         For Each cu In From t In shown_curve_numbers Order By t.CenterX
 
             Dim am As New vdText(ActiveDoc, cu.Curve._index_sld.ToString, New gPoint(cu.CenterX, 0), 2)
-            am.HorJustify = CType(6, VdConstHorJust)
+            am.HorJustify = VdConstHorJust.VdTextHorCenter
             am.PenColor.SystemColor = cu.Curve.Color
             am.Update()
             Dim ht As Double = am.BoundingBox.Width / 2 + MarkPadding

@@ -236,8 +236,8 @@ Partial Public Class CurveViewer
 
                     ' The text is anchored halfway between the two intersections.
                     Dim lMText As New vdMText(Me.ActiveDoc, "Grading Margin" & vbCrLf & CStr(tdif) & "sec @ " & CStr(Math.Round(I, 2)) & "A" & vbCrLf & nMax & CStr(Math.Round(tMax, 2)) & "sec" & vbCrLf & nMin & CStr(Math.Round(tMin, 2)) & "sec", New gPoint(pt1.x, pt1.y - ((pt1.y - pt2.y) / 2)), MarkTextHeight)
-                    lMText.HorJustify = CType(6, VdConstHorJust)
-                    lMText.VerJustify = CType(100, VdConstVerJust)
+                    lMText.HorJustify = VdConstHorJust.VdTextHorCenter
+                    lMText.VerJustify = VdConstVerJust.VdTextVerCen
 
                     lMText.BackgroundMaskBorder = True
                     lMText.BackGroundMask = True

@@ -437,7 +437,7 @@ Partial Public Class CurveViewer
         ' behind.
         _deltat_areas.Clear()
         If Not _marks_figures_shown Then Return
-        Dim screen = render IsNot Nothing AndAlso render.Display <> CType(5, vdRender.DisplayMode) AndAlso Not UnderMagnifier
+        Dim screen = render IsNot Nothing AndAlso render.Display <> vdRender.DisplayMode.BOUNDINGBOX AndAlso Not UnderMagnifier
         For Each m In MarkLists()
             If m.DeltaTs Is Nothing Then Continue For
             For Each d In m.DeltaTs

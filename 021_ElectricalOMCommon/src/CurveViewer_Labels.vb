@@ -57,9 +57,9 @@ Partial Public Class CurveViewer
         box.InsertionPoint = New gPoint(boxX, boxY - boxH)
         box.Width = boxW
         box.Height = boxH
-        ' Highlights are drawn only without display mode 5, with a render and outside the
+        ' Highlights are drawn only without the BOUNDINGBOX display mode, with a render and outside the
         ' magnifier, so printed and magnified output stays plain.
-        Dim onScreen = render IsNot Nothing AndAlso render.Display <> CType(5, vdRender.DisplayMode) AndAlso Not UnderMagnifier
+        Dim onScreen = render IsNot Nothing AndAlso render.Display <> vdRender.DisplayMode.BOUNDINGBOX AndAlso Not UnderMagnifier
         box.PenColor.SystemColor = If(onScreen AndAlso _mark_selected Is l, Color.Lime, colour)
         box.PenWidth = 0.1
         ' At 100 the box gets no fill at all, only its border.
@@ -437,7 +437,7 @@ Partial Public Class CurveViewer
             Next
         End If
         'Selected mark - highlight
-        If Not (render Is Nothing OrElse render.Display = CType(5, vdRender.DisplayMode) OrElse UnderMagnifier) Then
+        If Not (render Is Nothing OrElse render.Display = vdRender.DisplayMode.BOUNDINGBOX OrElse UnderMagnifier) Then
             If TypeOf _mark_selected Is SelectivityFaultLine Then
                 Dim fx = MarkX(CType(_mark_selected, SelectivityFaultLine).Fault)
                 Dim d = New vdLine(ActiveDoc, New gPoint(fx, 0), New gPoint(fx, HeightP))

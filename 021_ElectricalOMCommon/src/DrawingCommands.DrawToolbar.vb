@@ -24,7 +24,7 @@ Partial Public Class DrawingCommands
         ' No mouse button and no key opens the object snap dialog.
         doc.OsnapDialogButton = MouseButtons.None
         doc.OsnapDialogKey = Keys.None
-        doc.ActionScaleMode = CType(2, MiviTro.Professional.CommandActions.ActionGetTranfromSelection.ScaleModeFlag)
+        doc.ActionScaleMode = MiviTro.Professional.CommandActions.ActionGetTranfromSelection.ScaleModeFlag.FitToUserDefine
         doc.OrbitActionKey = CType(Integer.MaxValue, vdDocument.KeyWithMouseStroke)
         ToolStripEditActions.Enabled = True
         ' All Symbols is hidden in every module.

@@ -402,7 +402,7 @@ noexit:
         If ToolStripButtonDisableSnapOnLockLayers.Checked Then
             ActiveDoc.LockLayerMethod = CType(114, vdDocument.LockLayerMethodEnum)
         Else
-            ActiveDoc.LockLayerMethod = CType(118, vdDocument.LockLayerMethodEnum)
+            ActiveDoc.LockLayerMethod = vdDocument.LockLayerMethodEnum.Default
         End If
 
         ActiveDoc.UndoHistory.PopEnable()
@@ -459,7 +459,7 @@ noexit:
 
         ActiveDoc.PolarTrack = ToolStripButtonPolarTrack.Checked
 
-        ActiveDoc.PolarTrackActionFlag = CType(0, MiviTro.Professional.Actions.PolarTrackActionFlags)
+        ActiveDoc.PolarTrackActionFlag = MiviTro.Professional.Actions.PolarTrackActionFlags.None
         If ToolStripButtonPolarTrack.Checked Then
             ' When on, tracking snaps every 5 degrees, which is 72 directions per turn. When off,
             ' the angle goes back to 90 degrees.

@@ -47,9 +47,9 @@ Partial Public Class PDViewer
         Dim InCD As Double = 0
         Dim cntdevclean As Integer = 0
 
-        dvcDetails.Document.FileProperties.PDFExportProperties = CType(2, vdFileProperties.PDFExportPropertiesFlags)
+        dvcDetails.Document.FileProperties.PDFExportProperties = vdFileProperties.PDFExportPropertiesFlags.DrawTextAsSelected
         If GlobalData.SpacialTextPdf Then
-            dvcDetails.Document.FileProperties.PDFExportProperties = CType(0, vdFileProperties.PDFExportPropertiesFlags)
+            dvcDetails.Document.FileProperties.PDFExportProperties = vdFileProperties.PDFExportPropertiesFlags.None
         End If
         dvcDetails.Document.FileProperties.DoublePrecision = 3
         Dim Report As New List(Of String)

@@ -179,8 +179,8 @@ Partial Public Class PDViewer
 
             ElseIf Not inWhiteFill Then
                 ' Figures inside white areas keep their colour. Outside them, black pens and text
-                ' with colour flag 192 switch to foreground.
-                If IsCadBlack(f.PenColor) OrElse (txt AndAlso f.PenColor.ColorFlag = 192) Then
+                ' with the ByLayer colour flag switch to foreground.
+                If IsCadBlack(f.PenColor) OrElse (txt AndAlso f.PenColor.ColorFlag = vdObjects.vdColor.ColorType.ByLayer) Then
                     f.PenColor = New vdObjects.vdColor(vdObjects.vdColor.ColorType.Foreground)
                 End If
             End If

@@ -108,10 +108,10 @@ Partial Public Class SymbolBuilder
         DrawingCommands1.ActiveDoc = ActiveDoc
         BuilderDrawingControl1.VdFramedControl1.ShowMenu(False)
 
-        BuilderDrawingControl1.VdFramedControl1.SetLayoutStyle(CType(5, vdFramedControl.LayoutStyle), True)
-        BuilderDrawingControl1.VdFramedControl1.SetLayoutStyle(CType(6, vdFramedControl.LayoutStyle), True)
-        BuilderDrawingControl1.VdFramedControl1.SetLayoutStyle(CType(4, vdFramedControl.LayoutStyle), False)
-        BuilderDrawingControl1.VdFramedControl1.SetLayoutStyle(CType(3, vdFramedControl.LayoutStyle), False)
+        BuilderDrawingControl1.VdFramedControl1.SetLayoutStyle(vdFramedControl.LayoutStyle.HorizodalScroll, True)
+        BuilderDrawingControl1.VdFramedControl1.SetLayoutStyle(vdFramedControl.LayoutStyle.VericalScroll, True)
+        BuilderDrawingControl1.VdFramedControl1.SetLayoutStyle(vdFramedControl.LayoutStyle.LayoutTab, False)
+        BuilderDrawingControl1.VdFramedControl1.SetLayoutStyle(vdFramedControl.LayoutStyle.StatusBar, False)
 
         BuilderDrawingControl1.VdFramedControl1.BaseControl.ActiveDocument.ShowUCSAxis = False
 
@@ -148,18 +148,18 @@ Partial Public Class SymbolBuilder
 
         ActiveDoc.GridMeasure.GridColor.SystemColor = Color.DimGray
         ActiveDoc.GridMeasure.TextColor.SystemColor = Color.DimGray
-        ActiveDoc.GridMeasure.LineWeightMinor = CType(0, VdConstLineWeight)
-        ActiveDoc.GridMeasure.LineWeight = CType(0, VdConstLineWeight)
+        ActiveDoc.GridMeasure.LineWeightMinor = VdConstLineWeight.LW_0
+        ActiveDoc.GridMeasure.LineWeight = VdConstLineWeight.LW_0
         ActiveDoc.GridMeasure.DisplayText = False
 
         ActiveDoc.GridMeasure.MinGridLineDistance = 0
         ActiveDoc.SnapSpaceX = 0.01
         ActiveDoc.SnapSpaceY = 0.01
         ActiveDoc.OsnapModePreserve = True
-        ActiveDoc.OsnapDialogKey = 0
+        ActiveDoc.OsnapDialogKey = Keys.None
         ActiveDoc.OrbitActionKey = Integer.MaxValue
 
-        ActiveDoc.GlobalRenderProperties.SelectionPreview = CType(1, vdRenderGlobalProperties.SelectionPreviewFlags)
+        ActiveDoc.GlobalRenderProperties.SelectionPreview = vdRenderGlobalProperties.SelectionPreviewFlags.ON
         ActiveDoc.PenCapsSquare = True
 
         ActiveDoc.EnableAutoFocus = True
@@ -170,7 +170,7 @@ Partial Public Class SymbolBuilder
 
         ActiveDoc.OsnapModePreserve = True
 
-        ActiveDoc.osnapMode = 0
+        ActiveDoc.osnapMode = OsnapMode.NONE
 
         DrawingCommands1.init(DrawingCommands.ModuleParentEnum.SymbolBuilder, ActiveDoc, BuilderDrawingControl1.VdFramedControl1.CommandLine, grid, BuilderDrawingControl1.VdFramedControl1.BaseControl, Nothing, Nothing)
         ActiveDoc.ZoomExtents()

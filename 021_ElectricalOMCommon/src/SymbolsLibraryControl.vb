@@ -674,8 +674,7 @@ Public Class SymbolsLibraryControl
         Dim fd As New SaveFileDialog
         fd.Filter = "eom lib vdml file|*.vdml"
         fd.FileName = "export.vdml"
-        ' 1 is DialogResult.OK.
-        If fd.ShowDialog = 1 Then
+        If fd.ShowDialog = DialogResult.OK Then
             ' Overwrites an existing file at the chosen path.
             IO.File.Copy(VDFFile, fd.FileName, True)
             MessageBox.Show("Export completed!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -685,7 +684,7 @@ Public Class SymbolsLibraryControl
     Private Sub ImportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportToolStripMenuItem.Click
         Dim fd As New OpenFileDialog
         fd.Filter = "eom lib vdml file|*.vdml"
-        If fd.ShowDialog = 1 Then
+        If fd.ShowDialog = DialogResult.OK Then
             Dim cmp As New vdDocumentComponent
             cmp.Document.Open(fd.FileName)
             For Each bl As vdBlock In cmp.Document.Blocks

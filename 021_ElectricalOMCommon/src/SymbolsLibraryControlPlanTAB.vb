@@ -803,7 +803,7 @@ Public Class SymbolsLibraryControlPlanTAB
         ' Figures already gripped in the plan count as the selection, with every grip set adding
         ' its items.
         For Each ss As vdSelection In ActiveDoc.Selections
-            If ss.Name.StartsWith("VDGRIPSET_") AndAlso ss.Count > 0 Then ss1.AddRange(ss, CType(1, vdSelection.AddItemCheck))
+            If ss.Name.StartsWith("VDGRIPSET_") AndAlso ss.Count > 0 Then ss1.AddRange(ss, vdSelection.AddItemCheck.RemoveInVisibleEntities)
         Next
 
         If ss1.Count = 0 Then

@@ -250,10 +250,10 @@ Namespace Global.ElectricalOMCommon
 
         Public Function AllowAFDD() As Boolean
             ' True only for an AC type 1 circuit with its own CPD up to 250 V. Its device rating
-            ' must be from 6 to 63 inclusive, its family 0, RCBO or HPMCB, and the device must
+            ' must be from 6 to 63 inclusive, its family MCB, RCBO or HPMCB, and the device must
             ' have no arc-fault detection already.
             If Me.DC = False AndAlso Me.type = 1 AndAlso useCPD = True AndAlso VoltsPhase <= 250 AndAlso DeviceInSC.Rating >= 6 AndAlso DeviceInSC.Rating <= 63 Then
-                If DeviceInSC.DeviceFamelyType = 0 OrElse DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.RCBO OrElse DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.HPMCB Then
+                If DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.MCB OrElse DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.RCBO OrElse DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.HPMCB Then
                     If DeviceInSC IsNot Nothing AndAlso DeviceInSC.Afd = False Then
                         Return True
                     Else
