@@ -53,8 +53,8 @@ Partial Public Class LayersTree
             s.FreezeEvents = True
         End If
         ActiveDoc.ActionRemoveAll(True)
-        ActiveDoc.LockLayerMethod = CType(127, vdObjects.vdDocument.LockLayerMethodEnum)
-        ActiveDoc.LockLayerMethod = CType(4, vdObjects.vdDocument.LockLayerMethodEnum)
+        ActiveDoc.LockLayerMethod = vdObjects.vdDocument.LockLayerMethodEnum.EnableAll
+        ActiveDoc.LockLayerMethod = vdObjects.vdDocument.LockLayerMethodEnum.EnableGetObjectSnap
 
         TextBoxName.Text = e.Node.Tag.XProperties("Name")
 

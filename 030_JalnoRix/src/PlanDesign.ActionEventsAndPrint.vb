@@ -277,9 +277,9 @@ Partial Public Class PlanDesign
         Dim Fb As Single = 210
         Dim ps As String = LayersTree1.ComboBoxPageSize.SelectedItem
         If ps IsNot Nothing Then
-            ActiveDoc.FileProperties.PDFExportProperties = CType(2, vdFileProperties.PDFExportPropertiesFlags)
+            ActiveDoc.FileProperties.PDFExportProperties = vdFileProperties.PDFExportPropertiesFlags.DrawTextAsSelected
             If GlobalData.SpacialTextPdf Then
-                ActiveDoc.FileProperties.PDFExportProperties = 0
+                ActiveDoc.FileProperties.PDFExportProperties = vdFileProperties.PDFExportPropertiesFlags.None
             End If
 
             Dim oldDoublePrecision As Integer = ActiveDoc.FileProperties.DoublePrecision

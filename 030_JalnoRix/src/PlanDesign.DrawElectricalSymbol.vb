@@ -118,10 +118,10 @@ Partial Public Class PlanDesign
 
             If InsertProperties.CheckBoxSnapToWall.Checked Then
 
-                ActiveDoc.LockLayerMethod = CType(125, vdDocument.LockLayerMethodEnum)
+                ActiveDoc.LockLayerMethod = vdDocument.LockLayerMethodEnum.Basic
                 ' Object snap is off during the wall pick. The mode saved before the loop is
                 ' restored for normal placement and at the end of every pass.
-                ActiveDoc.osnapMode = 0
+                ActiveDoc.osnapMode = OsnapMode.NONE
 
                 Dim m As MiviTro.Geometry.gPoint = ActiveDoc.ActionUtility.getUserPoint()
 
@@ -158,7 +158,7 @@ Partial Public Class PlanDesign
 
             Else
 
-                ActiveDoc.LockLayerMethod = CType(4, vdDocument.LockLayerMethodEnum)
+                ActiveDoc.LockLayerMethod = vdDocument.LockLayerMethodEnum.EnableGetObjectSnap
                 ActiveDoc.osnapMode = OSNAP
 
 
@@ -377,10 +377,10 @@ Partial Public Class PlanDesign
                     ZeroPolyline(pol)
 
                     If WiringProperties.CheckBoxCurved.Checked Then
-                        pol.SPlineFlag = CType(1, VdConstSplineFlag)
+                        pol.SPlineFlag = VdConstSplineFlag.SFlagFITTING
 
                     Else
-                        pol.SPlineFlag = CType(0, VdConstSplineFlag)
+                        pol.SPlineFlag = VdConstSplineFlag.SFlagSTANDARD
 
                     End If
 
@@ -559,7 +559,7 @@ Partial Public Class PlanDesign
 
             ' DoNotUndo is raised only for the duration of the lock-method reset.
             PlanFunctions.DoNotUndo = True
-            ActiveDoc.LockLayerMethod = CType(4, vdDocument.LockLayerMethodEnum)
+            ActiveDoc.LockLayerMethod = vdDocument.LockLayerMethodEnum.EnableGetObjectSnap
             PlanFunctions.DoNotUndo = False
             SplitContainerElectricalTools.Panel1Collapsed = False
             SplitContainerElectricalTools.Panel2Collapsed = True

@@ -63,7 +63,7 @@ Partial Public Class PlanDesign
                             ' Only set for millimetre documents; otherwise the new document keeps
                             ' its default units.
                             If IsMm(ActiveDoc) Then
-                                ExportDoc.InsUnits = 4
+                                ExportDoc.InsUnits = vdDocument.InsUnitsEnum.Millimeters
                             End If
                             Dim exportExt As String = "dwg"
                             If ls.RadioButton2.Checked Then exportExt = "dxf"
@@ -158,7 +158,7 @@ Partial Public Class PlanDesign
                                         ' look.
                                         Dim hatch As vdPrimary = CType(ent, vdPrimary).Clone(ExportDoc)
                                         CType(hatch, vdPolyline).HatchProperties.FillBkColor = New vdColor(CType(193, vdColor.ColorType))
-                                        CType(hatch, vdPolyline).HatchProperties.FillColor = New vdColor(CType(192, vdColor.ColorType))
+                                        CType(hatch, vdPolyline).HatchProperties.FillColor = New vdColor(vdColor.ColorType.ByLayer)
                                         CType(hatch, vdPolyline).HatchProperties.Solid2dTransparency = 255
                                         CType(hatch, vdPolyline).HatchProperties.FillBkColor.AlphaBlending = 0
                                         CType(hatch, vdPolyline).HatchProperties.FillColor.AlphaBlending = 255
@@ -258,12 +258,12 @@ Partial Public Class PlanDesign
     ''' </summary>
     Public Sub setFrameOptions()
         'Frame and Layout Options
-        VdFramedControl1.SetLayoutStyle(CType(3, vdControls.vdFramedControl.LayoutStyle), True)
-        VdFramedControl1.SetLayoutStyle(CType(1, vdControls.vdFramedControl.LayoutStyle), True)
-        VdFramedControl1.SetLayoutStyle(CType(4, vdControls.vdFramedControl.LayoutStyle), False)
-        VdFramedControl1.SetLayoutStyle(CType(2, vdControls.vdFramedControl.LayoutStyle), False)
-        VdFramedControl1.SetLayoutStyle(CType(5, vdControls.vdFramedControl.LayoutStyle), True)
-        VdFramedControl1.SetLayoutStyle(CType(6, vdControls.vdFramedControl.LayoutStyle), True)
+        VdFramedControl1.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.StatusBar, True)
+        VdFramedControl1.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.CommandLine, True)
+        VdFramedControl1.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.LayoutTab, False)
+        VdFramedControl1.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.PropertyGrid, False)
+        VdFramedControl1.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.HorizodalScroll, True)
+        VdFramedControl1.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.VericalScroll, True)
     End Sub
 
     Private Sub SplitContainer5_SplitterMoved(sender As Object, e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer5.SplitterMoved

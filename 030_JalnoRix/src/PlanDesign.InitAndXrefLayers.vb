@@ -36,8 +36,8 @@ Partial Public Class PlanDesign
         setFrameOptions()
 
         VdFramedControl1.ShowMenu(False)
-        VdFramedControl1.SetStatusBarOption(CType(255, vdControls.vdFramedControl.StatusBarOptions), False)
-        VdFramedControl1.SetStatusBarOption(CType(16, vdControls.vdFramedControl.StatusBarOptions), True)
+        VdFramedControl1.SetStatusBarOption(vdControls.vdFramedControl.StatusBarOptions.All, False)
+        VdFramedControl1.SetStatusBarOption(vdControls.vdFramedControl.StatusBarOptions.OrthoButton, True)
         ListControls(VdFramedControl1)
         VdFramedControl1.CommandLine.Height = 20
         VdFramedControl1.CommandLine.MaxNumberOfCommandsShown = 3
@@ -49,7 +49,7 @@ Partial Public Class PlanDesign
             CType(CommandLine.Parent.Parent, System.Windows.Forms.SplitContainer).BorderStyle = BorderStyle.FixedSingle
         End If
 
-        VdFramedControl1.SetLayoutStyle(CType(2, vdControls.vdFramedControl.LayoutStyle), False)
+        VdFramedControl1.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.PropertyGrid, False)
 
 
         BaseControl = VdFramedControl1.BaseControl
@@ -67,7 +67,7 @@ Partial Public Class PlanDesign
         Me.ApplyFastDrawing()
 
 
-        Me.ActiveDoc.GroupGrips = CType(0, vdDocument.GroupGripsEnum)
+        Me.ActiveDoc.GroupGrips = vdDocument.GroupGripsEnum.AllEntities
 
 
         Me.ActiveDoc.FreezeGridEvents = False
@@ -79,8 +79,8 @@ Partial Public Class PlanDesign
         ' Shared defaults are applied first so the grid and snap settings below override them for
         ' this screen.
         SetActiveDocDefaults(ActiveDoc, ModuleParentEnum.Plan)
-        Me.ActiveDoc.GridMeasure.LineWeightMinor = CType(0, MiviTro.Professional.Constants.VdConstLineWeight)
-        Me.ActiveDoc.GridMeasure.LineWeight = CType(0, MiviTro.Professional.Constants.VdConstLineWeight)
+        Me.ActiveDoc.GridMeasure.LineWeightMinor = MiviTro.Professional.Constants.VdConstLineWeight.LW_0
+        Me.ActiveDoc.GridMeasure.LineWeight = MiviTro.Professional.Constants.VdConstLineWeight.LW_0
         Me.ActiveDoc.GridMeasure.DisplayText = False
         Me.ActiveDoc.GridMeasure.MinGridLineDistance = 5
         Me.ActiveDoc.GridMeasure.Visible = False
@@ -93,7 +93,7 @@ Partial Public Class PlanDesign
         Me.ActiveDoc.OrbitActionKey = Int32.MaxValue
         Me.ActiveDoc.EnableActiveLayerFrozen = True
         Me.ActiveDoc.EnableAutoFocus = True
-        ActiveDoc.GlobalRenderProperties.SelectionPreview = CType(1, MiviTro.Render.vdRenderGlobalProperties.SelectionPreviewFlags)
+        ActiveDoc.GlobalRenderProperties.SelectionPreview = MiviTro.Render.vdRenderGlobalProperties.SelectionPreviewFlags.ON
         ActiveDoc.GlobalRenderProperties.SelectionPreviewBreakDrawTime = 40
 
         ActiveDoc.GlobalRenderProperties.ShowGripsOnActions = True
@@ -194,7 +194,7 @@ Partial Public Class PlanDesign
         Me.ToolStripComboBoxCopyToLayer.ComboBox.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
         AddHandler Me.ToolStripComboBoxCopyToLayer.ComboBox.DrawItem, AddressOf ToolStripComboBoxMoveToLayer_DrawItem
 
-        ActiveDoc.FileProperties.DefaultDrawingCodePage = CType(32, MiviTro.Render.grTextStyle.VdConstCodePage)
+        ActiveDoc.FileProperties.DefaultDrawingCodePage = MiviTro.Render.grTextStyle.VdConstCodePage.ansi_1253
         If Not main.FromOpen Then
             Me.ApplyUnitsForNewPlan()
         End If

@@ -33,7 +33,7 @@ Partial Public Class PlanDesign
         _DrawingCommands.ResetOsnaps(True)
         LayersTree1.RebuildTree()
 
-        ActiveDoc.LockLayerMethod = CType(4, MiviTro.Professional.vdObjects.vdDocument.LockLayerMethodEnum)
+        ActiveDoc.LockLayerMethod = MiviTro.Professional.vdObjects.vdDocument.LockLayerMethodEnum.EnableGetObjectSnap
 
         BaseControl.ContextMenuStrip = ContextMenuStripCommands
         SetContextMenustripImages()
@@ -53,7 +53,7 @@ Partial Public Class PlanDesign
         ' FixingDuringInit raised meanwhile so other code can tell that these edits come from
         ' initialization. Keep the restore after the loop, or the document stays on the temporary
         ' method.
-        ActiveDoc.LockLayerMethod = CType(127, MiviTro.Professional.vdObjects.vdDocument.LockLayerMethodEnum)
+        ActiveDoc.LockLayerMethod = MiviTro.Professional.vdObjects.vdDocument.LockLayerMethodEnum.EnableAll
         For Each fig As MiviTro.Professional.vdPrimaries.vdFigure In ActiveDoc.Model.Entities
             If TypeOf (fig) Is CustomVDFObjects.Plan.BaseSymbol Then
                 Dim sy As CustomVDFObjects.Plan.BaseSymbol = fig
@@ -384,14 +384,14 @@ Partial Public Class PlanDesign
                 ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_BlockInOut *= -1
                 ActiveDoc.Redraw(True)
             ElseIf ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_UNDER_WALL Then
-                ' Space cycles the wall justification: 2 → 0, 1 → 0, 0 → 2. After one press it
-                ' only alternates between 0 and 2.
-                If ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = CType(2, VdConstMultilineJustification) Then
-                    ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = CType(0, VdConstMultilineJustification)
-                ElseIf ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = CType(1, VdConstMultilineJustification) Then
-                    ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = CType(0, VdConstMultilineJustification)
-                ElseIf ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = CType(0, VdConstMultilineJustification) Then
-                    ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = CType(2, VdConstMultilineJustification)
+                ' Space cycles the wall justification: Bottom → Top, Middle → Top, Top → Bottom. After one press it
+                ' only alternates between Top and Bottom.
+                If ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = VdConstMultilineJustification.Bottom Then
+                    ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = VdConstMultilineJustification.Top
+                ElseIf ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = VdConstMultilineJustification.Middle Then
+                    ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = VdConstMultilineJustification.Top
+                ElseIf ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = VdConstMultilineJustification.Top Then
+                    ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = VdConstMultilineJustification.Bottom
                 End If
                 ActiveDoc.Redraw(True)
             End If

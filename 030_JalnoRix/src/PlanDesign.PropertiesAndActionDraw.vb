@@ -127,9 +127,9 @@ Partial Public Class PlanDesign
             Try
                 Dim rect As vdCurves
                 Dim newWidth As Double
-                ' Justification 0 offsets to one side by the wall width. Any other justification
+                ' Top justification offsets to one side by the wall width. Any other justification
                 ' offsets the same distance to the opposite side.
-                If DrawingFunctions.ACTION_WALL_JUSTIFICATION = CType(0, VdConstMultilineJustification) Then
+                If DrawingFunctions.ACTION_WALL_JUSTIFICATION = VdConstMultilineJustification.Top Then
                     newWidth = CDbl(NumericUpDownWallWidth.Value)
                     rect = ActPoly.getOffsetCurveEx(newWidth, 20, 0.0000001)
                 Else
@@ -177,7 +177,7 @@ Partial Public Class PlanDesign
             ' places. For example, an area of 12.345 shows as 12.35m². Abs keeps the label
             ' positive whatever sign Area gives.
             Dim MName As New vdFigures.vdMText(ActiveDoc, Me.TextBoxSpaceName.Text & " " & vbNewLine & Math.Abs(Math.Round(PlanUnits.ToSquareMetres(ActiveDoc, ActPoly.Area), 2)) & "m²", ActPoly.BoundingBox.MidPoint, 0.25 * UnitFactor)
-            MName.HorJustify = CType(6, VdConstHorJust)
+            MName.HorJustify = VdConstHorJust.VdTextHorCenter
             MName.Draw(PolyAction.Render)
         ElseIf DrawingFunctions.ACTION_POLYLINE_LINETYPE_CURVE AndAlso TypeOf (action) Is ActionPolyLine Then
             Dim polyAct As ActionPolyLine = DirectCast(action, ActionPolyLine)
@@ -379,7 +379,7 @@ Partial Public Class PlanDesign
 
                     Dim dm As vdDimension = New vdDimension(ActiveDoc)
                     dm.dimType = VdConstDimType.dim_Angular
-                    dm.AngularType = CType(1, VdConstDimAngularType)
+                    dm.AngularType = VdConstDimAngularType.Angle
                     dm.PenColor.AlphaBlending = 100
                     dm.DefPoint1 = New gPoint(gP1)
                     dm.DefPoint2 = New gPoint(gp2)

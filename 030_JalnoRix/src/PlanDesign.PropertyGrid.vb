@@ -62,7 +62,7 @@ Partial Public Class PlanDesign
 					Dim field As vdPolyline = TryCast(obj, vdPolyline)
 					' The area is shown without sign, e.g. -12.3456 m² becomes "12.35 m²".
 					Dim txt As New vdMText(ActiveDoc, field.XProperties("Space") & " " & vbCrLf & Math.Abs(Math.Round(ToSquareMetres(ActiveDoc, field.Area), 2)) & " m²", field.BoundingBox.MidPoint, 0.25 * UnitFactor)
-					txt.HorJustify = CType(6, VdConstHorJust)
+					txt.HorJustify = VdConstHorJust.VdTextHorCenter
 					' The label and the polyline store each other's handle.
 					txt.XProperties("Space") = field.Handle
 

@@ -348,7 +348,7 @@ Partial Public Class PlanDesign
         Dim textTitle As New vdMText(ActiveDoc, legendTitleText, legendBox.MidPoint + New gPoint(0, legendBox.Height / 2 + 0.5), 0.175)
         textTitle.XProperties("_legend_") = True
         textTitle.XProperties("_main_title_") = True
-        textTitle.HorJustify = CType(6, VdConstHorJust)
+        textTitle.HorJustify = VdConstHorJust.VdTextHorCenter
         textTitle.Update()
         selection.Add(textTitle)
         legendBox.AddBox(textTitle.BoundingBox)

@@ -206,8 +206,8 @@ Partial Public Class PlanDesign
 
             If ActiveDoc IsNot Nothing Then
                 ActiveDoc.UndoHistory.PushEnable(False)
-                ' Lock mode is set back to 4 once the pick is over.
-                ActiveDoc.LockLayerMethod = CType(4, vdDocument.LockLayerMethodEnum)
+                ' Lock mode is set back to EnableGetObjectSnap once the pick is over.
+                ActiveDoc.LockLayerMethod = vdDocument.LockLayerMethodEnum.EnableGetObjectSnap
                 ActiveDoc.UndoHistory.PopEnable()
                 ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_UNDER_WIRING_SELECTION = False
                 SplitContainerElectricalTools.Panel1Collapsed = False
@@ -243,7 +243,7 @@ Partial Public Class PlanDesign
         Dim pt As gPoint = New gPoint
         ' Only the first entity under one click is used. A plain polyline is wired directly; an
         ' external-reference insert is searched for an inner polyline.
-        If ActiveDoc.ActionUtility.getUserEntityOneClick(ent, pt, CType(118, vdDocument.LockLayerMethodEnum), True) = StatusCode.Success _
+        If ActiveDoc.ActionUtility.getUserEntityOneClick(ent, pt, vdDocument.LockLayerMethodEnum.Default, True) = StatusCode.Success _
             AndAlso ent IsNot Nothing Then
             If TypeOf ent Is vdFigures.vdPolyline Then
                 DrawWiring(CType(ent, vdFigures.vdPolyline))
@@ -286,7 +286,7 @@ Partial Public Class PlanDesign
             SetPropertyGrid()
             ActiveDoc.ActionRemoveAll(True)
             ActiveDoc.UndoHistory.PushEnable(False)
-            ActiveDoc.LockLayerMethod = CType(4, vdDocument.LockLayerMethodEnum)
+            ActiveDoc.LockLayerMethod = vdDocument.LockLayerMethodEnum.EnableGetObjectSnap
             ActiveDoc.UndoHistory.PopEnable()
             SplitContainerElectricalTools.Panel1Collapsed = False
             SplitContainerElectricalTools.Panel2Collapsed = True
@@ -317,9 +317,9 @@ Partial Public Class PlanDesign
                     Dim pol2 As vdPolyline = Nothing
                     Try
                         Dim elementColl As vdCurves
-                        ' Justification 0 offsets by +width, any other value by -width, which puts
+                        ' Top justification offsets by +width, any other value by -width, which puts
                         ' the second wall line on the opposite side.
-                        If ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = 0 Then
+                        If ElectricalOMCommon.DrawingFunctions.DrawingFunctions.ACTION_WALL_JUSTIFICATION = VdConstMultilineJustification.Top Then
                             elementColl = pol.getOffsetCurveEx(System.Convert.ToDouble(NumericUpDownWallWidth.Value), 20, 0.0000001)
                         Else
                             elementColl = pol.getOffsetCurveEx(System.Convert.ToDouble(-1 * NumericUpDownWallWidth.Value), 20, 0.0000001)
@@ -424,7 +424,7 @@ Partial Public Class PlanDesign
                                                                                  2)) &
                                                                          " m²", .BoundingBox.MidPoint,
                                                                          0.25 * UnitFactor)
-                    tex.HorJustify = 6
+                    tex.HorJustify = VdConstHorJust.VdTextHorCenter
                     ' The outline and the label store each other's handle, so either figure can
                     ' find the other.
                     tex.XProperties("Space") = ACTION_POLYLINE.Handle

@@ -53,7 +53,7 @@ Partial Public Class PlanDesign
                 ' units high gives letters 20 high. Changing that constant resizes this printed
                 ' text too.
                 Dim MText As New vdMText(ActiveDoc, stateVars("Power"), objectBox.MidPoint, objectBox.Height / SlowLoadSeconds) 'Sec
-                MText.HorJustify = CType(6, VdConstHorJust)
+                MText.HorJustify = VdConstHorJust.VdTextHorCenter
                 MText.Rotation = Math.PI / 4
                 MText.XProperties("PrintSymbolColor") = True
                 MText.PenColor.SystemColor = Color.Red
@@ -73,8 +73,8 @@ Partial Public Class PlanDesign
                     ' Custom watermark height is a 25th of the box height, so a 500-unit sheet
                     ' gives 20-unit text.
                     Dim MText As New vdMText(ActiveDoc, WaterMark, objectBox.MidPoint, objectBox.Height / 25)
-                    MText.HorJustify = CType(6, VdConstHorJust)
-                    MText.VerJustify = CType(100, VdConstVerJust)
+                    MText.HorJustify = VdConstHorJust.VdTextHorCenter
+                    MText.VerJustify = VdConstVerJust.VdTextVerCen
                     MText.Rotation = Math.PI / 4
                     MText.PenColor.SystemColor = WaterMarkColor
                     MText.PenColor.AlphaBlending = WaterMarkTransparency

@@ -32,9 +32,9 @@ Public Class SymbolInsertProperties
         ' only the Rotate enablement changes.
         If _Plan.symbolAwait Then
             If CheckBoxSnapToWall.Checked Then
-                _Plan.ActiveDoc.LockLayerMethod = CType(125, vdDocument.LockLayerMethodEnum)
+                _Plan.ActiveDoc.LockLayerMethod = vdDocument.LockLayerMethodEnum.Basic
             Else
-                _Plan.ActiveDoc.LockLayerMethod = CType(4, vdDocument.LockLayerMethodEnum)
+                _Plan.ActiveDoc.LockLayerMethod = vdDocument.LockLayerMethodEnum.EnableGetObjectSnap
                 _Plan._DrawingCommands.SetOsnaps()
 
             End If
