@@ -205,8 +205,8 @@ Partial Public Class SchematicsControl
                             ' Numbers 10 and above use a smaller text height, 0.8 instead of
                             ' 1.1 × radius, so two digits fit inside the circle.
                             Dim numberText As New vdText(ActiveDoc, mark.Number.ToString(), center, radius * If(mark.Number >= 10, 0.8, 1.1)) With {
-                                .HorJustify = CType(6, VdConstHorJust),
-                                .VerJustify = CType(100, VdConstVerJust)
+                                .HorJustify = VdConstHorJust.VdTextHorCenter,
+                                .VerJustify = VdConstVerJust.VdTextVerCen
                             }
                             numberText.PenColor.SystemColor = Color.White
                             numberText.Update()

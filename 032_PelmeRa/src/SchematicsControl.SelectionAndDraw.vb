@@ -40,13 +40,13 @@ Partial Public Class SchematicsControl
     Public _user_figures As MiviTro.Professional.vdPrimaries.vdGroup
 
     Private Function isPrinting(ByVal render As vdRender) As Boolean
-        Return render.Display = CType(5, vdRender.DisplayMode) OrElse _
-            render.Display = CType(1, vdRender.DisplayMode) OrElse _
-            render.Display = CType(3, vdRender.DisplayMode) OrElse _
-            render.Display = CType(5, vdRender.DisplayMode) OrElse _
-            render.Display = CType(1, vdRender.DisplayMode) OrElse _
-            render.Display = CType(2, vdRender.DisplayMode) OrElse _
-            render.Display = CType(4, vdRender.DisplayMode)
+        Return render.Display = vdRender.DisplayMode.BOUNDINGBOX OrElse _
+            render.Display = vdRender.DisplayMode.SCREEN_ACTION OrElse _
+            render.Display = vdRender.DisplayMode.SCREEN_SELECT OrElse _
+            render.Display = vdRender.DisplayMode.BOUNDINGBOX OrElse _
+            render.Display = vdRender.DisplayMode.SCREEN_ACTION OrElse _
+            render.Display = vdRender.DisplayMode.SCREEN_ACTION_HIGHLIGHT OrElse _
+            render.Display = vdRender.DisplayMode.PRINT_MAX
     End Function
     Public Function AllowInSelection(ByVal f As vdFigure) As Boolean
         Dim res = (Not f.Deleted AndAlso f.Layer Is ActiveDoc.ActiveLayer AndAlso f.visibility = vdFigure.VisibilityEnum.Visible AndAlso Not f.Document Is Nothing)

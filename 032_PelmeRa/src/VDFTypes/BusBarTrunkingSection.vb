@@ -1325,8 +1325,8 @@ Public Class BusBarTrunkingSection
             Dim _tap_label As vdMText = TryCast(_figure, vdMText)
 
             If Not _tap_label Is Nothing Then
-                _tap_label.HorJustify = CType(6, VdConstHorJust)
-                _tap_label.VerJustify = CType(0, VdConstVerJust)
+                _tap_label.HorJustify = VdConstHorJust.VdTextHorCenter
+                _tap_label.VerJustify = VdConstVerJust.VdTextVerTop
             End If
 
             ' Exploded pieces are in local coordinates and are moved into world coordinates here.

@@ -410,7 +410,7 @@ Namespace VDFTypes
 						If entity.BoundingBox.Height > _hidden_way_height AndAlso entity.BoundingBox.Width > _hidden_way_height Then
 							Dim mtext As vdMText = TryCast(entity, vdMText)
 							If mtext IsNot Nothing Then
-								mtext.HorJustify = CType(6, VdConstHorJust)
+								mtext.HorJustify = VdConstHorJust.VdTextHorCenter
 								mtext.VerJustify = VdConstVerJust.VdTextVerBaseLine
 							End If
 							entity.PenColor = CType(_pen_vdcolor.Clone(), vdColor)
