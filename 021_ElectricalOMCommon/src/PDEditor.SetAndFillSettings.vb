@@ -46,11 +46,11 @@ Partial Public Class PDEditor
 
         ' Only the first LC and its first LCP receive rows. Any further LC or LCP elements are
         ' left as they are.
-        Dim forader = x.Element("Settings").Element("LCs").Element("LC").Element("LCP")
+        Dim lcp = x.Element("Settings").Element("LCs").Element("LC").Element("LCP")
         ' An existing LC keeps its Type. Only its Setting name is refreshed from the tree.
         x.Element("Settings").Element("LCs").Element("LC").Attribute("Setting").Value = Setting
         ' RemoveNodes drops the old LCV children but keeps attributes such as Plug and Default.
-        forader.RemoveNodes()
+        lcp.RemoveNodes()
 
 
         For Each row As DataGridViewRow In DataGridViewLCV.Rows
@@ -60,7 +60,7 @@ Partial Public Class PDEditor
                 row.Cells(1).Value IsNot Nothing AndAlso
                 row.Cells(2).Value IsNot Nothing AndAlso
                 row.Cells(3).Value IsNot Nothing Then
-                forader.Add(New XElement("LCV",
+                lcp.Add(New XElement("LCV",
                                               New XAttribute("L", row.Cells(0).Value),
                                               New XAttribute("V", row.Cells(1).Value),
                                               New XAttribute("Tmin", row.Cells(2).Value),

@@ -1182,18 +1182,18 @@ Partial Public Class main
 		Dim restore_to_schematic_text As String = "Restore to schematic"
 		Dim force_display_text As String = "Force display"
 
-		Dim fannds() As ToolStripItem
+		Dim found_items() As ToolStripItem
 		' Find matches on Name and searches sub-items too. Each item's Name is set to its text
 		' below so that these lookups find it on the next call.
-		fannds = ContextMenuStrip1.Items.Find(restore_to_schematic_text, True)
-		If fannds.Length > 0 Then
-			For Each t In fannds
+		found_items = ContextMenuStrip1.Items.Find(restore_to_schematic_text, True)
+		If found_items.Length > 0 Then
+			For Each t In found_items
 				ContextMenuStrip1.Items.Remove(t)
 			Next
 		End If
-		fannds = ContextMenuStrip1.Items.Find(force_display_text, True)
-		If fannds.Length > 0 Then
-			For Each t In fannds
+		found_items = ContextMenuStrip1.Items.Find(force_display_text, True)
+		If found_items.Length > 0 Then
+			For Each t In found_items
 				ContextMenuStrip1.Items.Remove(t)
 			Next
 		End If

@@ -212,7 +212,7 @@ Partial Public Class RootContainer
   ''' </summary>
   Public Sub _install_coupling_switboard_standalone(parent_switchboad As SwitchBoardOM, install_right As Boolean, Optional given_node As DistributionBoard = Nothing)
     _copy_for_undo()
-    Dim sowema = DisableRedraw()
+    Dim _redraw_guid = DisableRedraw()
     TreeView.SkipTreeSelectEvent = True
     Dim _supp As supply = _schematics_control._main.CreateSupplyNode(CType(parent_switchboad.TreeNode, DistributionBoard).type)
     ElectricalOMCommon.Functions._apply_unique_id(_supp)
@@ -288,7 +288,7 @@ Partial Public Class RootContainer
     CType(_current_node.ExtendedTag, CircuitOM).GeneralDescription(False)
     TreeView.SkipTreeSelectEvent = False
     TreeView.SelectedNode = parent_switchboad.TreeNode
-    EnableRedraw(sowema, True)
+    EnableRedraw(_redraw_guid, True)
     _source._undo_active = True
     _current_node.ExtendedTag._undo_active = True
   End Sub

@@ -37,7 +37,7 @@ Namespace Layouts
             Dim run_layout As Boolean = True
             ' The caller's SkipTreeSelectEvent value is kept so it can be restored afterwards
             ' rather than forced to False.
-            Dim macasi = _controllem.TreeView.SkipTreeSelectEvent
+            Dim old_skip_tree_select_event = _controllem.TreeView.SkipTreeSelectEvent
 
 
             Try
@@ -187,7 +187,7 @@ Namespace Layouts
                             If _previous_layout_manager IsNot Nothing Then _previous_layout_manager._RunLayout(True)
                             If _previous_internal_layout IsNot Nothing Then _previous_internal_layout.Layout(True)
                         End If
-                        _controllem.TreeView.SkipTreeSelectEvent = macasi
+                        _controllem.TreeView.SkipTreeSelectEvent = old_skip_tree_select_event
                         _controllem.EnableLayout(_current_guid)
                     End Try
                 Finally
