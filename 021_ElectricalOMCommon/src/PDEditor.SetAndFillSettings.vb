@@ -107,12 +107,11 @@ Partial Public Class PDEditor
         End If
         If refLTs Is Nothing Then refLTs = x.Element("Settings").Element("LTs")
 
-        Dim forader As XElement = refLTs
 
 
         ' Only child elements are cleared. LT attributes such as Setting, Track and Slope survive
         ' the rewrite.
-        forader.RemoveNodes()
+        refLTs.RemoveNodes()
 
         For Each row As DataGridViewRow In DataGridViewLTV.Rows
             If row.Cells(0).Value IsNot Nothing AndAlso
@@ -122,7 +121,7 @@ Partial Public Class PDEditor
                 ' RM is written only when the fifth cell is filled and not "0". The selection
                 ' handler adds a fifth cell only when RM is present, so the two stay symmetric.
                 If row.Cells(4).Value IsNot Nothing AndAlso row.Cells(4).Value <> "0" Then
-                    forader.Add(New XElement("LTV",
+                    refLTs.Add(New XElement("LTV",
                                 New XAttribute("L", row.Cells(0).Value),
                                 New XAttribute("V", row.Cells(1).Value),
                                 New XAttribute("Tmin", row.Cells(2).Value),
@@ -130,7 +129,7 @@ Partial Public Class PDEditor
                                 New XAttribute("RM", row.Cells(4).Value)))
 
                 Else
-                    forader.Add(New XElement("LTV",
+                    refLTs.Add(New XElement("LTV",
                                 New XAttribute("L", row.Cells(0).Value),
                                 New XAttribute("V", row.Cells(1).Value),
                                 New XAttribute("Tmin", row.Cells(2).Value),
@@ -172,17 +171,16 @@ Partial Public Class PDEditor
         If TextBoxSCSettingName.Text.Length > 0 Then
             refLTs.Attribute("Setting").Value = TextBoxSCSettingName.Text
         End If
-        Dim forader As XElement = refLTs
 
 
-        forader.RemoveNodes()
+        refLTs.RemoveNodes()
 
         For Each row As DataGridViewRow In DataGridViewSC.Rows
             If row.Cells(0).Value IsNot Nothing AndAlso
                 row.Cells(1).Value IsNot Nothing AndAlso
                 row.Cells(2).Value IsNot Nothing AndAlso
                 row.Cells(3).Value IsNot Nothing Then
-                forader.Add(New XElement("SCV",
+                refLTs.Add(New XElement("SCV",
                                          New XAttribute("L", row.Cells(0).Value),
                                          New XAttribute("V", row.Cells(1).Value),
                                          New XAttribute("Tmin", row.Cells(2).Value),
@@ -224,17 +222,16 @@ Partial Public Class PDEditor
         If TextBoxSTSettingName.Text.Length > 0 Then
             refLTs.Attribute("Setting").Value = TextBoxSTSettingName.Text
         End If
-        Dim forader As XElement = refLTs
 
 
-        forader.RemoveNodes()
+        refLTs.RemoveNodes()
 
         For Each row As DataGridViewRow In DataGridViewST.Rows
             If row.Cells(0).Value IsNot Nothing AndAlso
                 row.Cells(1).Value IsNot Nothing AndAlso
                 row.Cells(2).Value IsNot Nothing AndAlso
                 row.Cells(3).Value IsNot Nothing Then
-                forader.Add(New XElement("STV",
+                refLTs.Add(New XElement("STV",
                                          New XAttribute("L", row.Cells(0).Value),
                                          New XAttribute("V", row.Cells(1).Value),
                                          New XAttribute("Tmin", row.Cells(2).Value),
@@ -274,17 +271,16 @@ Partial Public Class PDEditor
         If TextBoxICSettingName.Text.Length > 0 Then
             refLTs.Attribute("Setting").Value = TextBoxICSettingName.Text
         End If
-        Dim forader As XElement = refLTs
 
 
-        forader.RemoveNodes()
+        refLTs.RemoveNodes()
 
         For Each row As DataGridViewRow In DataGridViewIC.Rows
             If row.Cells(0).Value IsNot Nothing AndAlso
                 row.Cells(1).Value IsNot Nothing AndAlso
                 row.Cells(2).Value IsNot Nothing AndAlso
                 row.Cells(3).Value IsNot Nothing Then
-                forader.Add(New XElement("SCV",
+                refLTs.Add(New XElement("SCV",
                                          New XAttribute("L", row.Cells(0).Value),
                                          New XAttribute("V", row.Cells(1).Value),
                                          New XAttribute("Tmin", row.Cells(2).Value),
@@ -315,17 +311,16 @@ Partial Public Class PDEditor
         ' Ground-fault rows go straight under GCs, with no per-setting element between them.
         Dim refLTs = x.Element("Settings").Element("GCs")
 
-        Dim forader As XElement = refLTs
 
 
-        forader.RemoveNodes()
+        refLTs.RemoveNodes()
 
         For Each row As DataGridViewRow In DataGridViewGC.Rows
             If row.Cells(0).Value IsNot Nothing AndAlso
                 row.Cells(1).Value IsNot Nothing AndAlso
                 row.Cells(2).Value IsNot Nothing AndAlso
                 row.Cells(3).Value IsNot Nothing Then
-                forader.Add(New XElement("GC",
+                refLTs.Add(New XElement("GC",
                                          New XAttribute("L", row.Cells(0).Value),
                                          New XAttribute("V", row.Cells(1).Value),
                                          New XAttribute("Tmin", row.Cells(2).Value),
@@ -360,17 +355,16 @@ Partial Public Class PDEditor
         ' Ground-time rows go straight under GTs. RemoveNodes keeps the I2t attributes.
         Dim refLTs = x.Element("Settings").Element("GTs")
 
-        Dim forader As XElement = refLTs
 
 
-        forader.RemoveNodes()
+        refLTs.RemoveNodes()
 
         For Each row As DataGridViewRow In DataGridViewGT.Rows
             If row.Cells(0).Value IsNot Nothing AndAlso
                 row.Cells(1).Value IsNot Nothing AndAlso
                 row.Cells(2).Value IsNot Nothing AndAlso
                 row.Cells(3).Value IsNot Nothing Then
-                forader.Add(New XElement("GT",
+                refLTs.Add(New XElement("GT",
                                          New XAttribute("L", row.Cells(0).Value),
                                          New XAttribute("V", row.Cells(1).Value),
                                          New XAttribute("Tmin", row.Cells(2).Value),
