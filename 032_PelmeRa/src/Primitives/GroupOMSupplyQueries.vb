@@ -4,7 +4,7 @@ Namespace Primitives
     ''' <summary>
     ''' What the supply selection asks of a board and of its candidate supplies.
     ''' </summary>
-    Public Module GroupOMAdded
+    Public Module GroupOMSupplyQueries
 
         ''' <summary>
         ''' True when a circuit of this board's own tree (a board it holds, at any depth) is the
