@@ -746,8 +746,7 @@ SOCN:
         ' This is I = 2πf·C·U, where C is the µF/km figure times the length in km. The 1e-6 from
         ' µF and the ×1000 to mA combine into the single /1000. Example: 100 m, 0.3296 µF/km, 50
         ' Hz and 230 V give 0.1 × 23815.6 / 1000 ≈ 2.38 mA.
-        Dim iffc_mA_ = local_l * (2 * Math.PI * c * Freq * volts) / 1000.0
-        Return iffc_mA_
+        Return local_l * (2 * Math.PI * c * Freq * volts) / 1000.0
     End Function
 
     ''' <summary>
@@ -759,8 +758,7 @@ SOCN:
         ' This divisor is fixed and does not depend on cable length or section. The result is
         ' volts / 1000, e.g. 230 V gives 0.23.
         Dim local_ra_med As Double = 1000.0
-        Dim ifr_mA_ = volts / local_ra_med
-        Return ifr_mA_
+        Return volts / local_ra_med
     End Function
 
 

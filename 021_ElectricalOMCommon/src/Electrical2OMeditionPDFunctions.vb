@@ -105,16 +105,14 @@ Public Module Electrical2OMeditionPDFunctions
 
             ' A vertical segment has all its times at one current, so that current is returned.
             If x2 = x1 Then
-                Dim time1 = x1
-                Return time1
+                Return x1
             End If
             ' Example: points (100 A, 10 s) and (1000 A, 0.1 s) give a = -2 and b = 5. A time of 1
             ' s then gives 10^2.5 ≈ 316 A. A flat segment makes a zero, so the result can be
             ' infinite or NaN rather than an exception.
             a = (Math.Log10(y2) - Math.Log10(y1)) / (Math.Log10(x2) - Math.Log10(x1))
             b = Math.Log10(y1) - a * Math.Log10(x1)
-            Dim Current As Double = 10 ^ ((Math.Log10(time) - b) / a)
-            Return Current
+            Return 10 ^ ((Math.Log10(time) - b) / a)
         Catch ex As Exception
             Return Double.NaN
         End Try
@@ -201,8 +199,7 @@ Public Module Electrical2OMeditionPDFunctions
             Return rms * 1.8
         Else
             Dim K = getK_FromRX(R, X)
-            Dim Peak = rms * (K * Math.Sqrt(2))
-            Return Peak
+            Return rms * (K * Math.Sqrt(2))
         End If
 
     End Function
@@ -214,8 +211,7 @@ Public Module Electrical2OMeditionPDFunctions
             Return peak / 1.8
         Else
             Dim K = getK_FromRX(R, X)
-            Dim rms = peak / (K * Math.Sqrt(2))
-            Return rms
+            Return peak / (K * Math.Sqrt(2))
         End If
     End Function
     Public Function PeakToRMS_OBS(ByVal peak As Double) As Double
@@ -791,8 +787,7 @@ Public Module Electrical2OMeditionPDFunctions
 
     End Function
     Friend Function CreateCurveObs(ByVal DeviceIn As DeviceIn, ByVal Settings As Hashtable, Optional ByVal MultForMCB As Double = 1.0) As Hashtable
-        Dim NP As Hashtable = Nothing
-        Return NP
+        Return Nothing
     End Function
     Friend Function ResetDeviceSettings(ByVal devicein As DeviceIn, ByVal pdSettings As Hashtable)
 
@@ -1280,7 +1275,6 @@ sk1:
         If code.Contains("/") Then
             code = Electrical2OMeditionFunctions.FixMethodCode(code)
         End If
-        Dim methoddescription = Electrical2OMeditionFunctions.methods_descriptions.Item(Electrical2OMeditionFunctions.methods.Item(code).Item("info_code"))
-        Return methoddescription
+        Return Electrical2OMeditionFunctions.methods_descriptions.Item(Electrical2OMeditionFunctions.methods.Item(code).Item("info_code"))
     End Function
 End Module

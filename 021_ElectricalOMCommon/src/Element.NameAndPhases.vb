@@ -211,8 +211,7 @@ Partial Public Class element
             ' without a project lookup.
             If _kind = "1000" Then Return GlobalData.FinalCircuitTypes.Spare
             If _kind = "999" Then Return GlobalData.FinalCircuitTypes.PowerFactorCorrector
-            Dim res = ProjectData.GetFinalCircuitType(_kind, type)
-            Return res
+            Return ProjectData.GetFinalCircuitType(_kind, type)
         End Get
     End Property
 

@@ -21,8 +21,7 @@ Public Class EquipmentTagTemplates
         If TreeView1.SelectedNode IsNot Nothing Then
             ' The result has the form "Name|Color", with the colour as a signed ARGB integer. A
             ' black type gives "Equipment|-16777216". With nothing selected the result is "".
-            Dim tmp As String = TreeView1.SelectedNode.Tag.Attribute("Name").Value & "|" & TreeView1.SelectedNode.Tag.Attribute("Color").Value
-            Return tmp
+            Return TreeView1.SelectedNode.Tag.Attribute("Name").Value & "|" & TreeView1.SelectedNode.Tag.Attribute("Color").Value
         End If
 
         Return ""

@@ -188,8 +188,7 @@ Public Module Functions
             Return d
         Catch ex As Exception
 
-            Dim d = Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\GARVAVIK Ltd\ElectricalOM\GARVAVIK ElectricalOM AutoSaves").FullName & "\"
-            Return d
+            Return Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\GARVAVIK Ltd\ElectricalOM\GARVAVIK ElectricalOM AutoSaves").FullName & "\"
         End Try
 
 
@@ -203,8 +202,7 @@ Public Module Functions
     End Function
 
     Public Function FTDirectory() As String
-        Dim d = Directory.CreateDirectory(DataDirectory() & "FT").FullName & "\"
-        Return d
+        Return Directory.CreateDirectory(DataDirectory() & "FT").FullName & "\"
     End Function
     <ThreadStatic()>
     Private _set_culture As CultureInfo
@@ -584,8 +582,7 @@ Public Module Functions
         End If
         Dim x = System.Convert.FromBase64String(imageString)
         Dim mm = New MemoryStream(x)
-        Dim i = System.Drawing.Image.FromStream(mm)
-        Return i
+        Return System.Drawing.Image.FromStream(mm)
     End Function
 
     Public Function BoolToYesNo(bool As Boolean) As String

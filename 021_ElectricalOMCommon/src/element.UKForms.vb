@@ -531,8 +531,7 @@ Partial Public Class element
 
     Public Shared Function getElementWayNoForSchedules(element As element, Optional db As db = Nothing, Optional include_phase As Boolean = False) As String
         'get the ways position for schedules
-        Dim str = element.WaysPosition
-        Return str
+        Return element.WaysPosition
     End Function
 
     ''' <summary>

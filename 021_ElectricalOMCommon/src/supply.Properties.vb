@@ -615,8 +615,7 @@ Partial Public Class supply
         Get
 
             ' The arc variant is built on every call and does not check UseEACProtection.
-            Dim begin_curve = New TimeAmparesCurve(EACProtectionDeviceIn, EACdeviceSettings, DC_Ikm, ParallelProtection * ParallelProtectionDerating, False, 1, Me, True, False, False)
-            Return begin_curve
+            Return New TimeAmparesCurve(EACProtectionDeviceIn, EACdeviceSettings, DC_Ikm, ParallelProtection * ParallelProtectionDerating, False, 1, Me, True, False, False)
         End Get
     End Property
 
