@@ -71,8 +71,7 @@ Public Class EmailSubmission
     End Function
 
     Public Shared Function getEmailer() As EmailRelay
-        Dim email As New EmailRelay("mail.submission.example", "ukforms@submission.example", "<smtp-password>")
-        Return email
+        Return New EmailRelay("mail.submission.example", "ukforms@submission.example", "<smtp-password>")
     End Function
 
     Private Sub ButtonTest_Click(sender As Object, e As EventArgs) Handles ButtonTest.Click
