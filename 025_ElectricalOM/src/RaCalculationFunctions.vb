@@ -109,8 +109,7 @@ Module RaCalculationFunctions
         Dim lambda = GroupFactorLambda(n)
 
         Dim inner = Math.Log(8.0 * L / d) - 1.0 + lambda * L / s
-        Dim result = rho / (2.0 * Math.PI * L * n) * inner
-        Return result
+        Return rho / (2.0 * Math.PI * L * n) * inner
 
     End Function
 
@@ -124,8 +123,7 @@ Module RaCalculationFunctions
         Dim lambda3 = 2.0 '// λ for n=3
 
         Dim inner = Math.Log(8.0 * L / d) - 1.0 + lambda3 * L / s
-        Dim result = rho / (2.0 * Math.PI * L * 3.0) * inner
-        Return result
+        Return rho / (2.0 * Math.PI * L * 3.0) * inner
 
     End Function
 
@@ -207,8 +205,7 @@ Module RaCalculationFunctions
 
         Dim numerator = term_bigD + term_smallD
 
-        Dim Rt = numerator / (2.0 * Math.PI * L)
-        Return Rt
+        Return numerator / (2.0 * Math.PI * L)
 
     End Function
 
@@ -325,8 +322,7 @@ Module RaCalculationFunctions
         ' z is the n-th root of βz·a·s^(n−1), a geometric mean of the rod radius and the spacing.
         ' For example, two rods with a = 0.008 and s = 1 give z = √0.008 ≈ 0.0894. For four rods,
         ' βz = √2.
-        Dim z = Math.Pow((beta_z * a) * Math.Pow(s, n - 1), 1.0 / n)
-        Return z
+        Return Math.Pow((beta_z * a) * Math.Pow(s, n - 1), 1.0 / n)
 
     End Function
 
@@ -401,8 +397,7 @@ Module RaCalculationFunctions
         Dim lambda = GroupFactorRods(n)
 
         Dim inner = Math.Log(8.0 * L / d) - 1.0 + lambda * L / s
-        Dim result = rho / (2.0 * Math.PI * L * n) * inner
-        Return result
+        Return rho / (2.0 * Math.PI * L * n) * inner
 
     End Function
 

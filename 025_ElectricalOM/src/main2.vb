@@ -497,8 +497,7 @@ Partial Public Class main
                                                                                    ' replaced board itself afterwards.
                                                                                    Dim p_element As element = copy_any(Functions._MainForm.paste(0), True, False)
                                                                                    targ.Nodes.Insert(sel.Index, p_element)
-                                                                                   Dim _sc As SwitchBoardOM = TryCast(p_element.ExtendedTag, SwitchBoardOM)
-                                                                                   Return _sc
+                                                                                   Return TryCast(p_element.ExtendedTag, SwitchBoardOM)
                                                                                End Function)
         Finally
 
