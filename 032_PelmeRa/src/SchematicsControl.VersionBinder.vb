@@ -69,8 +69,7 @@ Partial Public Class SchematicsControl
 
             Dim ReplaceWith =
                 Function(found As Match)
-                    Dim result0 = Regex.Replace(found.ToString(), "PublicKeyToken=\w+", "PublicKeyToken=null")
-                    Return result0
+                    Return Regex.Replace(found.ToString(), "PublicKeyToken=\w+", "PublicKeyToken=null")
                 End Function
 
             _str = Regex.Replace(_str, "SchematicsVDF,[^,]+,[^,]+,[^,]*PublicKeyToken=\w+.*", ReplaceWith)
@@ -83,8 +82,7 @@ Partial Public Class SchematicsControl
         End Sub
 
         Protected Function _find_assembly_version(assemblyName As String)
-            Dim _version = assemblyName.Split(",")(1).Split("=")(1)
-            Return _version
+            Return assemblyName.Split(",")(1).Split("=")(1)
         End Function
 
         Protected Function _old_assembly_version(_version As String) As Boolean

@@ -266,14 +266,12 @@ Public Class StandardPanel
         If _bx.PointInBox(_pt) = False Then
             Return -1
         End If
-        Dim _index_value_nullable As Integer = _nearest_slot_from_point_internal(_pt, _bx, _slots_required)
-        Return _index_value_nullable
+        Return _nearest_slot_from_point_internal(_pt, _bx, _slots_required)
 
     End Function
     Protected Function _find_slot(_occupant As StandardOccupant) As Integer
         Dim _occ_bx As Box = _occupant.BoundingBox
-        Dim ret As Integer = _nearest_slot_from_point(_occ_bx.MidPoint, _occupant._slots_required)
-        Return ret
+        Return _nearest_slot_from_point(_occ_bx.MidPoint, _occupant._slots_required)
     End Function
     Protected Overridable Sub _adjust_placement(ByRef _gp As gPoint)
         _gp.y = _insert.BoundingBox.MidPoint.y

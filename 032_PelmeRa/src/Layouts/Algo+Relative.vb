@@ -291,8 +291,7 @@ Namespace Layouts
             ''' alt is ignored, and a new ComponentFeeder is created on every call.
             ''' </summary>
             Public Overrides Function _extension(alt As Boolean) As DeviceManager
-                Dim _central As DeviceManager = New VDFTypes.ComponentFeeder
-                Return _central
+                Return New VDFTypes.ComponentFeeder
             End Function
 
             Public Overrides Function AltPoint(b As Box) As gPoint
@@ -456,8 +455,7 @@ Namespace Layouts
             End Function
 
             Public Overrides Function _extension(alt As Boolean) As DeviceManager
-                Dim _central As DeviceManager = New VDFTypes.ComponentFeeder
-                Return _central
+                Return New VDFTypes.ComponentFeeder
             End Function
 
             Public Overrides Function AltPoint(b As Box) As gPoint

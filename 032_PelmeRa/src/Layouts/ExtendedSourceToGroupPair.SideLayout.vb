@@ -30,8 +30,7 @@ Namespace Layouts
             Dim _pairs As New List(Of Triplet)
             ' Takes the larger of the base value and side two's managed dbs, so the lower padding
             ' covers whichever side reaches further. The triplet list is built and discarded.
-            Dim val = Math.Max(MyBase._obtain_lower_modules(), _obtain_lower_modules_internal(_obtain_managed_dbs(_pairs, FeederSide.Two)))
-            Return val
+            Return Math.Max(MyBase._obtain_lower_modules(), _obtain_lower_modules_internal(_obtain_managed_dbs(_pairs, FeederSide.Two)))
         End Function
         Protected Sub _clone_devices(ByVal _feeder As Object)
             Dim _len = Atoms.Length - 1

@@ -645,8 +645,7 @@ Namespace Layouts
         End Sub
 
         Public Overrides Function clone() As ExposedOM
-            Dim ln = New ExtendedSourceToGroupPair(Of SourceType, ContainerType)(Me)
-            Return ln
+            Return New ExtendedSourceToGroupPair(Of SourceType, ContainerType)(Me)
         End Function
 
         Protected Overridable Function _obtain_atoms_extended_side_one() As IEnumerable(Of CircuitOM)

@@ -66,23 +66,19 @@ Namespace Layouts
         End Sub
 
         Public Overrides Function clone() As ExposedOM
-            Dim mine As ExposedOM = New SourceToSupply(Of SourceType, ContainerType)(Me)
-            Return mine
+            Return New SourceToSupply(Of SourceType, ContainerType)(Me)
         End Function
 
         Public Overrides Function clone_no_children() As ExposedLayoutOM Implements Primitives.ExposedLayoutOM.clone_no_children
-            Dim mine As ExposedLayoutOM = New SourceToSupply(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.Normal)
-            Return mine
+            Return New SourceToSupply(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.Normal)
         End Function
 
         Public Overridable Function clone_for_new_supply() As ExposedLayoutOM
-            Dim mine As ExposedLayoutOM = New SourceToSupply(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.FromCloning)
-            Return mine
+            Return New SourceToSupply(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.FromCloning)
         End Function
 
         Public Function clone_with_supplies() As Object
-            Dim mine As Object = New SourceToSupply(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.Copy)
-            Return mine
+            Return New SourceToSupply(Of SourceType, ContainerType)(Me, Elements.InitializationMethod.Copy)
         End Function
 
         ''' <summary>

@@ -340,8 +340,7 @@ Namespace Layouts
         ''' The effective group is always the layout manager.
         ''' </summary>
         Protected Overrides Function _effective_group() As LayoutOM
-            Dim retValue As LayoutOM = Me.LayoutManager
-            Return retValue
+            Return Me.LayoutManager
         End Function
 
         ''' <summary>

@@ -274,8 +274,7 @@ Partial Public Class CustomFeeder
     ''' Always False at this level.
     ''' </summary>
     Public Overridable Function _has_labels_affecting_layout() As Boolean
-        Dim _has As Boolean = False
-        Return _has
+        Return False
     End Function
 
     Protected Overridable Sub _expand_box_for_labels(_box As Box)

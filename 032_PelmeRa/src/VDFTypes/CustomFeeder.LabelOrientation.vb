@@ -312,24 +312,21 @@ Partial Public Class CustomFeeder
         If ref IsNot Nothing Then
             ' Without a ref the configured default label is returned instead of a tree-derived
             ' one.
-            Dim _phase_1 = element.PhaseLabelL1(DirectCast(ref.TreeNode, ElectricalOMCommon.Tree.TreeNode), True)
-            Return _phase_1
+            Return element.PhaseLabelL1(DirectCast(ref.TreeNode, ElectricalOMCommon.Tree.TreeNode), True)
         End If
         Return GlobalData.PhaseLabelL1_DEF
     End Function
 
     Public Function GetPhaseLabelL2() As String Implements DeviceManager.PhaseLabel_2
         If ref IsNot Nothing Then
-            Dim _phase_2 = element.PhaseLabelL2(DirectCast(ref.TreeNode, ElectricalOMCommon.Tree.TreeNode), True)
-            Return _phase_2
+            Return element.PhaseLabelL2(DirectCast(ref.TreeNode, ElectricalOMCommon.Tree.TreeNode), True)
         End If
         Return GlobalData.PhaseLabelL2_DEF
     End Function
 
     Public Function GetPhaseLabelL3() As String Implements DeviceManager.PhaseLabel_3
         If ref IsNot Nothing Then
-            Dim _phase_3 = element.PhaseLabelL3(DirectCast(ref.TreeNode, ElectricalOMCommon.Tree.TreeNode), True)
-            Return _phase_3
+            Return element.PhaseLabelL3(DirectCast(ref.TreeNode, ElectricalOMCommon.Tree.TreeNode), True)
         End If
         Return GlobalData.PhaseLabelL3_DEF
     End Function

@@ -397,8 +397,7 @@ Partial Public Class CustomFeeder
 
     End Sub
     Public Overridable Function is_way_n(idx As Integer, Optional _side As FeederSide = FeederSide.One) As Boolean
-        Dim bRet As Boolean = False
-        Return bRet
+        Return False
     End Function
     ''' <summary>
     ''' Draw ways

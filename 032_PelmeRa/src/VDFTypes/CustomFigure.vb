@@ -659,8 +659,7 @@ Namespace VDFTypes
             Return MyBase._extent
         End Function
         Public Overrides Function _extent() As Double
-            Dim _e As Double = _extent_q()
-            Return _e
+            Return _extent_q()
         End Function
         Protected Overrides Function _label_one_insertion_point() As gPoint
             Dim _my_box As Box = _bounding_box()

@@ -515,8 +515,7 @@ Partial Public Class FeederPair
     End Sub
 
     Public Overrides Function GetDevicesForBoxDB() As System.Collections.Generic.List(Of Object)
-        Dim _list As List(Of Object) = MyBase.GetDevicesForBoxDB()
-        Return _list
+        Return MyBase.GetDevicesForBoxDB()
     End Function
 
     Public Overrides ReadOnly Property _BigBox As Box

@@ -67,8 +67,7 @@ Public Class _PlaceHolder
         m2.TransformPt(_ref, p1)
         m1.TransformPt(p1, p2)
 
-        Dim p3 As Geometry.gPoint = p2
-        Return p3
+        Return p2
     End Function
     ''' <summary>
     ''' Same round trip as label one. Returns Nothing when there is no label two.
