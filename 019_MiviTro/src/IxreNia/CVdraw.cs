@@ -576,8 +576,7 @@ namespace IxreNia
 			{
                 // This copies the name into a new string; an empty string when there is no arrow
                 // block.
-                string S = Wrapper.ArrowBlock == null ? string.Empty : new string(Wrapper.ArrowBlock.Name.ToCharArray());
-				return S;
+				return Wrapper.ArrowBlock == null ? string.Empty : new string(Wrapper.ArrowBlock.Name.ToCharArray());
 			}
 			set
 			{
@@ -603,8 +602,7 @@ namespace IxreNia
 		{
             get
             {
-                string S = Wrapper.TextStyle == null ? string.Empty : new string(Wrapper.TextStyle.Name.ToCharArray());
-                return S;
+                return Wrapper.TextStyle == null ? string.Empty : new string(Wrapper.TextStyle.Name.ToCharArray());
             }
             set
             {

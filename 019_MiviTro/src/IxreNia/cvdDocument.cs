@@ -328,8 +328,7 @@ namespace IxreNia
                         return false;
                     else
                     {
-                        object ret = info.GetValue(obj, null);
-                        return ret;
+                        return info.GetValue(obj, null);
                     }
                 }
                 catch
@@ -346,8 +345,7 @@ namespace IxreNia
                         return false;
                     else
                     {
-                        object ret = info.Invoke(obj, (object[])parameters);
-                        return ret;
+                        return info.Invoke(obj, (object[])parameters);
                     }
                 }
                 catch

@@ -73,8 +73,7 @@ namespace IxreNia
             // assigned as it stands.
             pObject.Direction = new MiviTro.Geometry.Vector(((IxreNia.cvdxyz)Direction).Wrapper);
             Wrapper.AddItem(pObject);
-            IxveVo.vdSectionClip vd = new IxreNia.cvdSectionClip(pObject);
-            return vd;
+            return new IxreNia.cvdSectionClip(pObject);
         }
         public IxveVo.vdSectionClip FindName(string Name)
         {

@@ -891,8 +891,7 @@ namespace talveRia
         private double ReadDouble(string dbl, NumberFormatInfo ni)
         {
 
-            double val = TryReadDouble(dbl, ni);
-            return val;
+            return TryReadDouble(dbl, ni);
 
 
         }

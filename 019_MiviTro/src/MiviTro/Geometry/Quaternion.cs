@@ -543,8 +543,7 @@ namespace MiviTro.Geometry
 
 
             v = mp.Zdir;
-            double angle = mp.Zangle;
-            return angle;
+            return mp.Zangle;
 
         }
 

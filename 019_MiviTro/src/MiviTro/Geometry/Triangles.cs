@@ -836,8 +836,7 @@ namespace MiviTro.Geometry
         /// </summary>
         public string ToString(string format)
         {
-            string s=mp1.ToString(format)+';'+mp2.ToString(format)+';'+mp3.ToString(format);
-            return s;
+            return mp1.ToString(format)+';'+mp2.ToString(format)+';'+mp3.ToString(format);
         }
 
         #endregion

@@ -72,8 +72,7 @@ namespace MiviTro.Render
 
 			public Box BBox()
 			{
-				Box b = new Box(new gPoint(xmin,ymin),new gPoint(xmax,ymax)) ;
-				return  b;
+				return new Box(new gPoint(xmin,ymin),new gPoint(xmax,ymax));
 			}
 
 			internal ShapeInfo(char _chr)

@@ -455,13 +455,11 @@ namespace MiviTro.Geometry.Extras
         }  
         private static VdPointbuf ptbufnew()
         {
-	        VdPointbuf ptbuf=new VdPointbuf();
-	        return ptbuf;
+	        return new VdPointbuf();
         }
         private static VdPointbuf ptbufnew( VdPointbuf from)
         {
-	        VdPointbuf ptbuf=new VdPointbuf(from);
-	        return ptbuf;
+	        return new VdPointbuf(from);
         }
         /// <summary>
         /// Links newptbuf after ptbuf and returns the new tail. If ptbuf is null, newptbuf becomes

@@ -165,8 +165,7 @@ namespace MiviTro.Professional.ActionUtilities
         private static int getobjectHandleHash(IVDHandle obj)
         {
             int hash = unchecked(17 * 23 + obj.GetType().GetHashCode());
-            int result = hash * 23 + obj.HandleId.GetHashCode();
-            return result;
+            return hash * 23 + obj.HandleId.GetHashCode();
         }
     }
 

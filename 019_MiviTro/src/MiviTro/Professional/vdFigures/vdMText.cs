@@ -1031,8 +1031,7 @@ namespace MiviTro.Professional.vdFigures
                 double rsb = 0.0;
                 grTextStyleExtra extra = onetext.CreateExtra();
                 onetext.Style.GrTextStyle.getShapeInfo(tmpsymbol, extra, out advanceWidth, out lsb, out width, out top, out bottom, out rsb);
-                double tmpw = advanceWidth + onetext.Style.GrTextStyle.TopLeftOffsetX - bottom;
-                return tmpw;
+                return advanceWidth + onetext.Style.GrTextStyle.TopLeftOffsetX - bottom;
             }
 
             /// <summary>

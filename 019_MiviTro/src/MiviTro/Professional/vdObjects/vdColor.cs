@@ -1344,8 +1344,7 @@ namespace MiviTro.Professional.vdObjects
 			if (p == null) return false;
 			// Two colors are equal only if their text forms, material matrix, material image and
 			// material extra all match.
-			bool ret=ToString().Equals(p.ToString()) && mMaterialMatrix==p.mMaterialMatrix && MaterialImage==p.MaterialImage && mExtra.Equals (p.mExtra);
-			return ret;
+			return ToString().Equals(p.ToString()) && mMaterialMatrix==p.mMaterialMatrix && MaterialImage==p.MaterialImage && mExtra.Equals (p.mExtra);
 		}
         /// <summary>
         /// Returns a value indicating whether this vdColor object has the same RBGA color as the System.Drawing.Color.

@@ -515,8 +515,7 @@ namespace MiviTro.Professional.vdObjects
 			{
 				if (mPasswords.ContainsKey(drawingfile))
 				{
-					string pass = mPasswords[drawingfile];
-					return pass;
+					return mPasswords[drawingfile];
 				}
 				else
 				{

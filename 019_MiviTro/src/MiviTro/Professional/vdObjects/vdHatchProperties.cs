@@ -507,8 +507,7 @@ namespace MiviTro.Professional.vdObjects
         {
             if (curve == null || curve.Deleted)
                 return null;
-            gPoints pts = curve.GetSamplePoints(curveResolution <= 0 ? 32 : curveResolution, pixelSize);
-            return pts;
+            return curve.GetSamplePoints(curveResolution <= 0 ? 32 : curveResolution, pixelSize);
         }
 
         /// <summary>
