@@ -840,8 +840,7 @@ namespace RevitLinkOM
                 phase = 3;
             }
 
-            string key = (panel.Symbol.FamilyName + " (" + panel.Symbol.Name + ")_" + phase).ToLower();
-            return key;
+            return (panel.Symbol.FamilyName + " (" + panel.Symbol.Name + ")_" + phase).ToLower();
         }
         /// <summary>
         /// Copies Family, BoardRating, BoardFaultLevel and BoardRMS1s from the matching board row
