@@ -183,7 +183,7 @@ Partial Public Module Electrical2OMeditionFunctions
     ''' </summary>
     Public Function getMicroFaradFromKVAr(kvar As Double, v As Double, f As Double) As Double
 
-        Return CDbl(159235) * CDbl(10 ^ 3) * kvar / (f * v ^ 2)
+        Return 159235 * 10 ^ 3 * kvar / (f * v ^ 2)
     End Function
 
     ''' <summary>

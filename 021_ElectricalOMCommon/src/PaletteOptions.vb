@@ -93,7 +93,7 @@ Public Class PaletteOptions
                 Dim spacing As Double = CDbl(regs.GetValue(PaletteOptionsEnum.GridDistance))
                 ' The grid line distance is stored in tenths of the spacing, e.g. 0.5 gives 5.
                 ' CUShort rounds half to even, so 0.25 gives 2 and reads back as 0.2.
-                doc.GridMeasure.MinGridLineDistance = CUShort(spacing * CDbl(10))
+                doc.GridMeasure.MinGridLineDistance = CUShort(spacing * 10)
                 doc.SnapSpaceX = spacing
                 doc.SnapSpaceY = spacing
             End If
@@ -188,7 +188,7 @@ Public Class PaletteOptions
                 Try
                     ' NumericUpDown throws outside 0.01 to 10. A distance of 0, or over 100, falls
                     ' back to 0.5.
-                    Me.NumericUpDownGridDistance.Value = .GridMeasure.MinGridLineDistance / CDbl(10)
+                    Me.NumericUpDownGridDistance.Value = .GridMeasure.MinGridLineDistance / 10
                 Catch ex As Exception
                     Me.NumericUpDownGridDistance.Value = 0.5
                 End Try
