@@ -1282,7 +1282,7 @@ Partial Module ReportDataSetFunctions
                                             Else
                                                 ' The same 1460 × 992 size as the 14.6 × 9.92 cm
                                                 ' bitmaps in the board branches.
-                                                Dim bm = New Bitmap(CInt(1460), CInt(992), BitmapWrapper.DefaultPixelFormat)
+                                                Dim bm = New Bitmap(1460, 992, BitmapWrapper.DefaultPixelFormat)
                                                 Dim g = Graphics.FromImage(bm)
                                                 main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.ActiveDoc.Model.RenderToGraphics(g, main.DiscriminationStudyControl1.PdViewer1.CurveViewer1.RenderExtents, bm.Width, bm.Height)
                                                 DiscrRow.Curve = ElectricalOMCommon.Functions.ImageToByte(bm, Drawing.Imaging.ImageFormat.Jpeg)

@@ -135,15 +135,15 @@ Public Class Warnings
         currPage += 1
 
         If (lang = "_en") Then
-            e.Graphics.DrawString("Warnings (" & warning_type & ") in project: " & project, New Font("Arial", CType(10, Single), FontStyle.Bold), Brushes.Black, 100, 20)
-            e.Graphics.DrawString("User: " & engineer, New Font("Arial", CType(10, Single), FontStyle.Bold), Brushes.Black, 100, 35)
+            e.Graphics.DrawString("Warnings (" & warning_type & ") in project: " & project, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, 100, 20)
+            e.Graphics.DrawString("User: " & engineer, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, 100, 35)
             e.Graphics.DrawLine(Pens.Black, 100, 55, 700, 55)
-            e.Graphics.DrawString("Page: " & currPage, New Font("Arial", CType(10, Single), FontStyle.Bold), Brushes.Black, 645, 20)
+            e.Graphics.DrawString("Page: " & currPage, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, 645, 20)
         Else
-            e.Graphics.DrawString("Προειδοποιήσεις (" & warning_type & ") έργου: " & project, New Font("Arial", CType(10, Single), FontStyle.Bold), Brushes.Black, 100, 20)
-            e.Graphics.DrawString("Μελετητής: " & engineer, New Font("Arial", CType(10, Single), FontStyle.Bold), Brushes.Black, 100, 35)
+            e.Graphics.DrawString("Προειδοποιήσεις (" & warning_type & ") έργου: " & project, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, 100, 20)
+            e.Graphics.DrawString("Μελετητής: " & engineer, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, 100, 35)
             e.Graphics.DrawLine(Pens.Black, 100, 55, 700, 55)
-            e.Graphics.DrawString("Σελίδα: " & currPage, New Font("Arial", CType(10, Single), FontStyle.Bold), Brushes.Black, 645, 20)
+            e.Graphics.DrawString("Σελίδα: " & currPage, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, 645, 20)
         End If
 
         'body
@@ -161,7 +161,7 @@ Public Class Warnings
             row = DataGridView1.Rows(j)
 
             If (lang = "_en") Then
-                e.Graphics.DrawString("Warning: " & j + 1, New Font("Arial", CType(8, Single), FontStyle.Bold), Brushes.Black, left, top)
+                e.Graphics.DrawString("Warning: " & j + 1, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, left, top)
                 'img
                 If (Not row.Cells(1).Value Is Nothing) Then
                     top += 20
@@ -169,7 +169,7 @@ Public Class Warnings
                 End If
 
                 top += 30
-                e.Graphics.DrawString("Item: " & row.Cells(2).Value, New Font("Arial", CType(8, Single), FontStyle.Regular), Brushes.Black, left, top)
+                e.Graphics.DrawString("Item: " & row.Cells(2).Value, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, left, top)
 
                 top += 20
                 Dim warn_str As String = CStr(row.Cells(4).Value)
@@ -177,12 +177,12 @@ Public Class Warnings
                 e.Graphics.DrawString("Warning(" & row.Cells(3).Value & "): " & warn_str, New Font("Arial", CType(warn_fsize, Single), FontStyle.Regular), Brushes.Black, left, top)
 
             Else
-                e.Graphics.DrawString("Προειδοποίηση: " & j + 1, New Font("Arial", CType(8, Single), FontStyle.Bold), Brushes.Black, left, top)
+                e.Graphics.DrawString("Προειδοποίηση: " & j + 1, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, left, top)
                 top += 20
                 e.Graphics.DrawImage(row.Cells(1).Value, New Point(left, top))
 
                 top += 30
-                e.Graphics.DrawString("Στοιχείο: " & row.Cells(2).Value, New Font("Arial", CType(8, Single), FontStyle.Regular), Brushes.Black, left, top)
+                e.Graphics.DrawString("Στοιχείο: " & row.Cells(2).Value, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, left, top)
 
                 top += 20
                 Dim warn_str As String = CStr(row.Cells(4).Value)
