@@ -168,8 +168,7 @@ Public Class StandardPanel
     End Sub
 
     Overrides Function _clone() As Object
-        Dim ret As New StandardPanel(Me)
-        Return ret
+        Return New StandardPanel(Me)
     End Function
 
     Protected Overrides Function _standard_length() As Integer

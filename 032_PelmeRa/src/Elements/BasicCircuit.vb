@@ -714,8 +714,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         End If
     End Sub
     Public Overrides Function clone() As Primitives.ExposedOM
-        Dim _new As BasicCircuit(Of TypeGraphic, TypeGraphicConductor) = New BasicCircuit(Of TypeGraphic, TypeGraphicConductor)(Me)
-        Return _new
+        Return New BasicCircuit(Of TypeGraphic, TypeGraphicConductor)(Me)
 
     End Function
 

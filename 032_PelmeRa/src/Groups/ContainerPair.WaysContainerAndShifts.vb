@@ -63,8 +63,7 @@ Namespace Groups
 			Arrays._copy_array(_occupied, ways._occupied)
 		End Sub
 		Public Overrides Function ShallowCopy() As BasicContainer(Of T)
-			Dim _shallow_copy As WaysContainer(Of T) = CType(Me._ShallowCopy(Of WaysContainer(Of T))(), WaysContainer(Of T))
-			Return _shallow_copy
+			Return CType(Me._ShallowCopy(Of WaysContainer(Of T))(), WaysContainer(Of T))
 		End Function
 
 #End Region
@@ -371,8 +370,7 @@ Namespace Groups
 
 #Region " ShallowCopy "
 		Public Overrides Function ShallowCopy() As BasicContainer(Of T)
-			Dim _shallow_copy As WaysContainerST3(Of T) = CType(Me._ShallowCopy(Of WaysContainerST3(Of T))(), WaysContainerST3(Of T))
-			Return _shallow_copy
+			Return CType(Me._ShallowCopy(Of WaysContainerST3(Of T))(), WaysContainerST3(Of T))
 		End Function
 #End Region
 
@@ -398,8 +396,7 @@ Namespace Groups
 
 #Region " ShallowCopy "
 		Public Overrides Function ShallowCopy() As BasicContainer(Of T)
-			Dim _shallow_copy As ContainerPair(Of T) = CType(Me._ShallowCopy(Of ContainerPair(Of T))(), ContainerPair(Of T))
-			Return _shallow_copy
+			Return CType(Me._ShallowCopy(Of ContainerPair(Of T))(), ContainerPair(Of T))
 		End Function
 #End Region
 

@@ -16,8 +16,7 @@ Namespace Groups
         Implements _ContainerPair
 
         Public Overrides Function ShallowCopy() As Groups.BasicContainer(Of T)
-            Dim cp As WaysContainerPair(Of T) = Me._ShallowCopy(Of WaysContainerPair(Of T))()
-            Return cp
+            Return Me._ShallowCopy(Of WaysContainerPair(Of T))()
         End Function
 
 #Region "Clone"
