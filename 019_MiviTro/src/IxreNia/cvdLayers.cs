@@ -167,16 +167,14 @@ namespace IxreNia
         }
         public IxveVo.vdLayer Add(string Name)
         {
-            IxreNia.cvdLayer vd = new IxreNia.cvdLayer(this.Wrapper.Add(Name));
-            return vd;
+            return new IxreNia.cvdLayer(this.Wrapper.Add(Name));
         }
         public IxveVo.vdLayer FindName(string Name)
         {
             MiviTro.Professional.vdPrimaries.vdLayer lay = this.Wrapper.FindName(Name);
             if (lay == null)
                 return null;
-            IxreNia.cvdLayer vd = new IxreNia.cvdLayer(lay);
-            return vd;
+            return new IxreNia.cvdLayer(lay);
         }
         public bool AddItem(IxveVo.vdLayer Object)
         {

@@ -168,16 +168,14 @@ namespace IxreNia
         }
         public IxveVo.vdLayout Add(string Name)
         {
-            IxreNia.cvdLayout vd = new IxreNia.cvdLayout(this.Wrapper.Add(Name));
-            return vd;
+            return new IxreNia.cvdLayout(this.Wrapper.Add(Name));
         }
         public IxveVo.vdLayout FindName(string Name)
         {
             MiviTro.Professional.vdPrimaries.vdLayout lay = this.Wrapper.FindName(Name);
             if (lay == null)
                 return null;
-            IxreNia.cvdLayout vd = new IxreNia.cvdLayout(lay);
-            return vd;
+            return new IxreNia.cvdLayout(lay);
         }
         public bool AddItem(IxveVo.vdLayout Object)
         {

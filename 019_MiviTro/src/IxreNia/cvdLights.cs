@@ -63,16 +63,14 @@ namespace IxreNia
         }
         public IxveVo.vdLight Add(string Name)
         {
-            IxreNia.cvdLight lt = new IxreNia.cvdLight(this.Wrapper.Add(Name));
-            return lt;
+            return new IxreNia.cvdLight(this.Wrapper.Add(Name));
         }
         public IxveVo.vdLight FindName(string Name)
         {
             MiviTro.Professional.vdFigures.vdLight lt = this.Wrapper.FindName(Name);
             if (lt == null)
                 return null;
-            IxreNia.cvdLight vd = new IxreNia.cvdLight(lt);
-            return vd;
+            return new IxreNia.cvdLight(lt);
         }
         public bool AddItem(IxveVo.vdLight Object)
         {

@@ -62,8 +62,7 @@ namespace IxreNia
         }
         public IxveVo.vdLineType Add(string LineTypeName)
         {
-            IxreNia.cvdLineType vd = new IxreNia.cvdLineType(this.Wrapper.Add(LineTypeName));
-            return vd;
+            return new IxreNia.cvdLineType(this.Wrapper.Add(LineTypeName));
         }
         public IxveVo.vdLineType FindName(string LineTypeName)
         {
@@ -71,8 +70,7 @@ namespace IxreNia
             // A missing name yields null for the client rather than a wrapper around null.
             if (lt == null)
                 return null;
-            IxreNia.cvdLineType vd = new IxreNia.cvdLineType(lt);
-            return vd;
+            return new IxreNia.cvdLineType(lt);
         }
     }
 }

@@ -80,8 +80,7 @@ namespace IxreNia
             MiviTro.Professional.vdObjects.vdSectionClip sc = this.Wrapper.FindName(Name);
             if (sc == null)
                 return null;
-            IxreNia.cvdSectionClip vd = new IxreNia.cvdSectionClip(sc);
-            return vd;
+            return new IxreNia.cvdSectionClip(sc);
         }
         public bool AddItem(IxveVo.vdSectionClip Object)
         {

@@ -127,8 +127,7 @@ namespace MiviTro.Geometry
         {
             // Copies the raw precision field, not the Precision property, so a negative stored
             // precision keeps its sign in the clone.
-            LUnits newun = new LUnits() { precision = precision, type = type, Zeros = Zeros };
-            return newun;
+            return new LUnits() { precision = precision, type = type, Zeros = Zeros };
         }
 
         #endregion
