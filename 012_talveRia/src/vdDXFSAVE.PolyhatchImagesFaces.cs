@@ -259,12 +259,12 @@ namespace talveRia
                                     arcEndAngle = 6.2831853071795862 - vdArc.StartAngle;
                                     arcCounterClockwise = 0;
                                 }
-                                arcStartAngle = arcStartAngle * 180.0 / 3.1415926535897931;
-                                arcEndAngle = arcEndAngle * 180.0 / 3.1415926535897931;
+                                arcStartAngle = arcStartAngle * 180.0 / Math.PI;
+                                arcEndAngle = arcEndAngle * 180.0 / Math.PI;
                                 // The next edge's expected start is the arc's end point: the converted
                                 // end angle for an unflipped arc, or that angle mirrored back for a
                                 // flipped one.
-                                lastPoint = MiviTro.Geometry.gPoint.Polar(vdArc.Center, (arcCounterClockwise == 1 ? arcEndAngle : 360.0 - arcEndAngle) * 3.1415926535897931 / 180.0, vdArc.Radius);
+                                lastPoint = MiviTro.Geometry.gPoint.Polar(vdArc.Center, (arcCounterClockwise == 1 ? arcEndAngle : 360.0 - arcEndAngle) * Math.PI / 180.0, vdArc.Radius);
                                 // The end angle is kept above the start so the sweep is positive.
                                 // Example: start 300°, end 60° is written as 300° to 420°.
                                 if (arcEndAngle < arcStartAngle)
@@ -316,8 +316,8 @@ namespace talveRia
                                     ellipseEndAngle = 6.2831853071795862 - vdEllipse.StartAngle;
                                     ellipseCounterClockwise = 0;
                                 }
-                                ellipseStartAngle = ellipseStartAngle * 180.0 / 3.1415926535897931;
-                                ellipseEndAngle = ellipseEndAngle * 180.0 / 3.1415926535897931;
+                                ellipseStartAngle = ellipseStartAngle * 180.0 / Math.PI;
+                                ellipseEndAngle = ellipseEndAngle * 180.0 / Math.PI;
                                 if (ellipseEndAngle < ellipseStartAngle)
                                 {
                                     ellipseEndAngle += 360.0;
@@ -539,7 +539,7 @@ namespace talveRia
                     break;
                 case MiviTro.Render.vdGdiPenStyle.GradientType.GradientType_LinearInverse:
                     value2 = "LINEAR";
-                    value += 3.1415926535897931;
+                    value += Math.PI;
                     break;
                 case MiviTro.Render.vdGdiPenStyle.GradientType.GradientType_SphericalInverse:
                     value2 = "INVSPHERICAL";

@@ -705,7 +705,7 @@ Namespace VDFTypes
                     ' Side-two extensions are first turned half a turn (π radians) about the X
                     ' axis and then given the feeder's own orientation, so they face the opposite
                     ' way from side one.
-                    _back_matrix.RotateXMatrix(3.141592653589793)
+                    _back_matrix.RotateXMatrix(Math.PI)
                     ' The offset is zeroed so this matrix only reorients the figures in place and
                     ' never moves them.
                     _back_matrix.Offset = New gPoint

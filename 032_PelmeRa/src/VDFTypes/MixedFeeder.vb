@@ -278,7 +278,7 @@ Namespace VDFTypes
         ''' </summary>
         Protected Overridable Sub _make_reversed(_extension As LayoutOM)
             Dim m As New Matrix
-            Call m.RotateYMatrix(3.141592653589793)
+            Call m.RotateYMatrix(Math.PI)
             Call _extension.ReorientateFigures(m, False)
         End Sub
 
