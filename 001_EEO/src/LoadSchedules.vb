@@ -92,6 +92,10 @@ Public Class LoadSchedules
             If Not s Is Nothing Then
                 TextBox1.Text = s.Name
                 EditSchedules.BuildScheduleLine(ActDoc, s)
+            Else
+                TextBox1.Text = ""
+                ActDoc.Model.Entities.RemoveAll()
+                ActDoc.Redraw(True)
             End If
         End If
     End Sub
