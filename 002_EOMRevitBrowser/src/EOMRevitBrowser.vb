@@ -203,6 +203,7 @@ Public Class SelectionGroup
             Dim revitVer As String = doc.Application.VersionNumber
             OnCompleted(New SelectionGroupCompletedEventArgs(revitVer, uiapp))
         Catch Ex As Exception
+            System.Windows.Forms.MessageBox.Show(Ex.Message, "Error Updating EOM Document!", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Sub
 
