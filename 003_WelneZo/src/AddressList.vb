@@ -29,9 +29,17 @@ Public Class AddressList
                 ' Commits pending binding edits into the row before its values are read for the
                 ' insert.
                 f.BindingSource.EndEdit()
-                AddressesTableAdapter.Insert(a.ID, a.ClientID, a.Installation, a.Occupier, a.ContactName, a.Tel, a.Mobile, a.Fax, a.Email, a.Website, a.Address1, a.Address2, a.Address3, a.City, a.County, a.PostCode, a.Notes)
+                f.Dispose()
+                Try
+                    AddressesTableAdapter.Insert(a.ID, a.ClientID, a.Installation, a.Occupier, a.ContactName, a.Tel, a.Mobile, a.Fax, a.Email, a.Website, a.Address1, a.Address2, a.Address3, a.City, a.County, a.PostCode, a.Notes)
+                Catch
+                    DataSetUKForms1.Addresses.RemoveAddressesRow(a)
+                    GridView1.RefreshData()
+                    Throw
+                End Try
                 GridView1.RefreshData()
             Else
+                f.Dispose()
                 DataSetUKForms1.Addresses.RemoveAddressesRow(a)
                 GridView1.RefreshData()
             End If
@@ -80,7 +88,7 @@ Public Class AddressList
                 ' The database row is deleted first. If that throws, the local row is left
                 ' unchanged.
                 AddressesTableAdapter.DeleteByID(r.ID)
-                r.Delete()
+                DataSetUKForms1.Addresses.RemoveAddressesRow(r)
                 GridControl1.RefreshDataSource()
                 GridView1.RefreshData()
             End If
@@ -103,8 +111,10 @@ Public Class AddressList
                 f.clientRow = r
                 If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     f.BindingSource.EndEdit()
+                    f.Dispose()
                     AddressesTableAdapter.UpdateAddress(a.ClientID, a.Installation, a.Occupier, a.ContactName, a.Tel, a.Mobile, a.Fax, a.Email, a.Website, a.Address1, a.Address2, a.Address3, a.City, a.County, a.PostCode, a.Notes, a.ID)
                 Else
+                    f.Dispose()
                     a.ItemArray = ar
                 End If
                 GridControl1.RefreshDataSource()
