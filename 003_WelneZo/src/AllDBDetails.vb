@@ -148,9 +148,12 @@ Public Class AllDBDetails
             ' Negative handles are group or new-item rows, which have no DBTest to write to.
             If Me.GridView1.FocusedRowHandle < 0 Then Exit Sub
             ' Row handles follow the current sort and filter, so the value goes to the focused row
-            ' and every visible row below it, not to hidden rows.
+            ' and every visible row below it that is not locked, not to hidden rows.
             For i = Me.GridView1.FocusedRowHandle To GridView1.RowCount - 1
-                Me.GridView1.SetRowCellValue(i, Col, Val)
+                Dim RowDBT = CType(Me.GridView1.GetRow(i), DBTest)
+                If RowDBT Is Nothing OrElse Not RowDBT.Islocked Then
+                    Me.GridView1.SetRowCellValue(i, Col, Val)
+                End If
             Next
         Catch ex As Exception
             MessageBox.Show("Error:" + ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
