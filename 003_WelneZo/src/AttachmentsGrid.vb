@@ -23,9 +23,11 @@ Public Class AttachmentsGrid
     Public _dbtest As DBTest
     Public Locked As Boolean
     ''' <summary>
-    ''' Last editor that was spell-checked, used to skip checking the same editor object again.
+    ''' Last editor that was spell-checked, used with the cell below to skip checking the same cell again.
     ''' </summary>
     Private checkedEditor As BaseEdit
+    Private checkedRowHandle As Integer
+    Private checkedColumn As GridColumn
     Public IsCertificateObservations As Boolean
 
     Private Sub gridView1_ShownEditor(sender As Object, e As EventArgs) Handles GridView1.ShownEditor
@@ -34,11 +36,13 @@ Public Class AttachmentsGrid
             If edit IsNot Nothing AndAlso General.SpellChecker1.CanCheck(GridView1.ActiveEditor) Then
                 General.SpellChecker1.SetShowSpellCheckMenu(GridView1.ActiveEditor, True)
 
-                ' The check runs only when the active editor object differs from the last one
-                ' checked. Reopening the same editor object skips it.
-                If Not Object.ReferenceEquals(checkedEditor, GridView1.ActiveEditor) Then
+                ' The check runs only when the active editor object or its cell differs from the
+                ' last one checked. Reopening the same cell skips it.
+                If Not (Object.ReferenceEquals(checkedEditor, GridView1.ActiveEditor) AndAlso checkedRowHandle = GridView1.FocusedRowHandle AndAlso checkedColumn Is GridView1.FocusedColumn) Then
                     General.SpellChecker1.Check(edit)
                     checkedEditor = GridView1.ActiveEditor
+                    checkedRowHandle = GridView1.FocusedRowHandle
+                    checkedColumn = GridView1.FocusedColumn
                     ' performance: spell check only once for each cell.
                 End If
             End If
@@ -203,7 +207,7 @@ Public Class AttachmentsGrid
         Dim myOpenFileDialog As New OpenFileDialog
         myOpenFileDialog.Filter = "Image Files (*.bmp;*.jpg;*.jpeg;*.gif;*.png)|*.bmp;*.jpg;*.jpeg;*.gif;*.png"
         If (myOpenFileDialog.ShowDialog() = DialogResult.OK) Then
-            ' If the image fails to load, the exception is dropped, nothing is added and the grid
+            ' If the image fails to load, a message is shown, nothing is added and the grid
             ' is not reloaded.
             Try
                 If Not _certficate Is Nothing Then
@@ -224,6 +228,7 @@ Public Class AttachmentsGrid
 
                 reload()
             Catch failed As Exception
+                MessageBox.Show("The selected file could not be loaded as an image." & Environment.NewLine & failed.Message, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
             End Try
         End If
@@ -311,6 +316,7 @@ Public Class AttachmentsGrid
                 att.ShowDialog()
                 ' Reloads after the viewer closes so edits made there are shown.
                 reload()
+                att.Dispose()
             End If
         End If
     End Sub
@@ -319,10 +325,11 @@ Public Class AttachmentsGrid
     End Function
 
     Private view As DXMenuItem
+    Private change As DXMenuItem
 
     Private Sub RepositoryItemPictureEdit2_PopupMenuShowing(sender As Object, e As PopupMenuShowingEventArgs) Handles RepositoryItemPictureEdit2.PopupMenuShowing
-        ' This runs only on the first popup. Afterwards view stays set and the block is skipped,
-        ' so Change keeps the Enabled state Locked had at that time.
+        ' This runs only on the first popup. Afterwards view stays set and the block is skipped;
+        ' the Enabled state of Change is refreshed from Locked on every popup.
         If view Is Nothing Then
             view = New DXMenuItem("View", Sub() view_click())
             view.BeginGroup = True
@@ -330,7 +337,7 @@ Public Class AttachmentsGrid
             e.PopupMenu.Items.Add(view)
             Dim c As New DXMenuItem("Change", AddressOf Change_click)
             c.BeginGroup = True
-            c.Enabled = Not Locked
+            change = c
             e.PopupMenu.Items.Add(c)
             For Each i As DXMenuItem In e.PopupMenu.Items
                 ' Built-in items are hidden only when their caption is exactly one of these
@@ -340,6 +347,7 @@ Public Class AttachmentsGrid
                 End If
             Next
         End If
+        change.Enabled = Not Locked
     End Sub
 
     Sub Change_click(sender As Object, e As EventArgs)
