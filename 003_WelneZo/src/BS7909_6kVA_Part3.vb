@@ -50,7 +50,9 @@ Public Class BS7909_6kVA_Part3
                     End If
 
                     Using fs As New FileStream(dialog.FileName, FileMode.Open, FileAccess.Read)
-                        picSignature.Image = Image.FromStream(fs)
+                        Using img As Image = Image.FromStream(fs)
+                            picSignature.Image = New Bitmap(img)
+                        End Using
                     End Using
 
                     ' The path reaches _cert at once, while the ticked box only reaches
@@ -79,7 +81,9 @@ Public Class BS7909_6kVA_Part3
                     End If
 
                     Using fs As New IO.FileStream(_cert.Use_Signature_File, IO.FileMode.Open, IO.FileAccess.Read)
-                        picSignature.Image = Image.FromStream(fs)
+                        Using img As Image = Image.FromStream(fs)
+                            picSignature.Image = New Bitmap(img)
+                        End Using
                     End Using
                 Else
                     ' A missing file leaves any current picture in place.
