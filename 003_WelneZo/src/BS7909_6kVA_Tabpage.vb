@@ -75,6 +75,8 @@ Public Class BS7909_6kVA_Tabpage
 
         Dim pdf = Directories.Dir.Reporting.ToString + getGUID() + ".pdf"
         report1.ExportToPdf(pdf)
+        report1.PrintingSystem.Dispose()
+        report1.Dispose()
 
         Dim rp = New ReportViewerPdf
         rp._allowprint = _main.Reportview1.allowprint
