@@ -50,7 +50,9 @@ Public Class BS7909_G1_Part4
                     End If
 
                     Using fs As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        picSigned.Image = Image.FromStream(fs)
+                        Using img As Image = Image.FromStream(fs)
+                            picSigned.Image = New Bitmap(img)
+                        End Using
                     End Using
 
                     ' The full chosen path is stored, so moving or deleting the file later shows
@@ -75,7 +77,9 @@ Public Class BS7909_G1_Part4
                     End If
 
                     Using fs As New FileStream(Me._cert.BS7909_G1_Sign_File, FileMode.Open, FileAccess.Read)
-                        picSigned.Image = Image.FromStream(fs)
+                        Using img As Image = Image.FromStream(fs)
+                            picSigned.Image = New Bitmap(img)
+                        End Using
                     End Using
                 Else
                     MessageBox.Show("Saved signature image file was not found.")
