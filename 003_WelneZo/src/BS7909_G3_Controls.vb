@@ -16,6 +16,7 @@ Partial Public Class BS7909_G3_Controls
     End Sub
 
     Public Sub Close()
+        _isInit = False
         _ukctrl = Nothing
         _cert = Nothing
         BS7909_G3_Part11.Close()
@@ -32,6 +33,7 @@ Partial Public Class BS7909_G3_Controls
             _ukctrl = ukctrl
             _cert = cert
             LoadData(cert, ukctrl)
+            _isInit = True
         End If
 
     End Sub
