@@ -57,7 +57,9 @@ Public Class BS7909_G3_Part3
                     End If
 
                     Using imgStream As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        picSignature.Image = Image.FromStream(imgStream)
+                        Using img As Image = Image.FromStream(imgStream)
+                            picSignature.Image = New Bitmap(img)
+                        End Using
                     End Using
 
                     ' The file path is written to the certificate straight away rather than in
@@ -87,7 +89,9 @@ Public Class BS7909_G3_Part3
                     End If
 
                     Using imgStream As New FileStream(_cert.G3_Part3_Use_Signature_File, FileMode.Open, FileAccess.Read)
-                        picSignature.Image = Image.FromStream(imgStream)
+                        Using img As Image = Image.FromStream(imgStream)
+                            picSignature.Image = New Bitmap(img)
+                        End Using
                     End Using
                 Else
                     MessageBox.Show("Saved signature image file was not found.")
