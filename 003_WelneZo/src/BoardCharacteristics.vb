@@ -156,6 +156,7 @@ Public Class BoardCharacteristics
         Dim bc As New DBImages
         bc._init(Me._dbtest)
         bc.ShowDialog(Me)
+        bc.Dispose()
     End Sub
     ''' <summary>
     ''' A Nothing argument leaves both the current board and the controls untouched.
@@ -215,11 +216,9 @@ Public Class BoardCharacteristics
 
             ' Me.Controls holds only GroupControl1. Disabling it disables every field and button
             ' nested inside.
-            If _dbtest.Islocked Then
-                For Each cnt As Control In Me.Controls
-                    cnt.Enabled = False
-                Next
-            End If
+            For Each cnt As Control In Me.Controls
+                cnt.Enabled = Not _dbtest.Islocked
+            Next
 
             UnderInit = False
         End If
@@ -289,6 +288,7 @@ Public Class BoardCharacteristics
         If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             TextEditMultiFunctional.Text = bc.GetSelection()
         End If
+        bc.Dispose()
 
     End Sub
 
@@ -303,6 +303,7 @@ Public Class BoardCharacteristics
         If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             TextEditInstulation.Text = bc.GetSelection()
         End If
+        bc.Dispose()
 
     End Sub
 
@@ -317,6 +318,7 @@ Public Class BoardCharacteristics
         If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             TextEditRCD.Text = bc.GetSelection()
         End If
+        bc.Dispose()
 
     End Sub
 
@@ -331,6 +333,7 @@ Public Class BoardCharacteristics
         If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             TextEditContinuity.Text = bc.GetSelection()
         End If
+        bc.Dispose()
 
     End Sub
 
@@ -345,6 +348,7 @@ Public Class BoardCharacteristics
         If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             TextEditZs.Text = bc.GetSelection()
         End If
+        bc.Dispose()
 
     End Sub
 
@@ -359,6 +363,7 @@ Public Class BoardCharacteristics
         If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             TextEditEarthElectrode.Text = bc.GetSelection()
         End If
+        bc.Dispose()
 
     End Sub
 
@@ -455,6 +460,7 @@ Public Class BoardCharacteristics
                 End If
             End If
         End If
+        bc.Dispose()
 
     End Sub
 
@@ -522,7 +528,7 @@ Public Class BoardCharacteristics
     Private Sub SimpleButtonApplyToAll_Click(sender As Object, e As EventArgs) Handles SimpleButtonApplyToAllEngineerDetails.Click
 
         ' Any result other than Cancel counts as confirmation.
-        If MessageBox.Show("Please confirm set to All DBs", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> System.Windows.Forms.DialogResult.Cancel Then
+        If _dbtest IsNot Nothing AndAlso _dbtest.Certificate IsNot Nothing AndAlso MessageBox.Show("Please confirm set to All DBs", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> System.Windows.Forms.DialogResult.Cancel Then
 
             Dim UseSignature As Boolean = False
             Dim useSignatureFile As String = ""
@@ -556,7 +562,7 @@ Public Class BoardCharacteristics
     ''' </summary>
     Private Sub SimpleButtonApplyAllTestInstruments_Click(sender As Object, e As EventArgs) Handles SimpleButtonApplyAllTestInstruments.Click
 
-        If MessageBox.Show("Please confirm set to All DBs", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> System.Windows.Forms.DialogResult.Cancel Then
+        If _dbtest IsNot Nothing AndAlso _dbtest.Certificate IsNot Nothing AndAlso MessageBox.Show("Please confirm set to All DBs", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> System.Windows.Forms.DialogResult.Cancel Then
 
             For Each db As DBTest In _dbtest.Certificate.DBTests
 
@@ -580,7 +586,7 @@ Public Class BoardCharacteristics
     ''' </summary>
     Private Sub SimpleButton7_Click(sender As Object, e As EventArgs) Handles SimpleButton7.Click
 
-        If MessageBox.Show("Please confirm set test date to All DBs", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> System.Windows.Forms.DialogResult.Cancel Then
+        If _dbtest IsNot Nothing AndAlso _dbtest.Certificate IsNot Nothing AndAlso MessageBox.Show("Please confirm set test date to All DBs", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> System.Windows.Forms.DialogResult.Cancel Then
 
             For Each db As DBTest In _dbtest.Certificate.DBTests
 
