@@ -206,7 +206,7 @@ Partial Public Class CertificateForm
             tp = DirectCast(_certificate_control, Solar_PV_TabPage).TabPanelArrayGrid
         ElseIf TypeOf _certificate_control Is BS_7909_Tab_Page Then
             tp = DirectCast(_certificate_control, BS_7909_Tab_Page).TabPane1
-            DirectCast(_certificate_control, BS_7909_Tab_Page).DB_TestResults1.FillAllBlankWithNAToolStripMenuItem1.PerformClick()
+            If sender Is ToolStripButtonEmptyNA Then DirectCast(_certificate_control, BS_7909_Tab_Page).DB_TestResults1.FillAllBlankWithNAToolStripMenuItem1.PerformClick()
         ElseIf TypeOf _certificate_control Is BS7909_G3_TabPage Then
             tp = DirectCast(_certificate_control, BS7909_G3_TabPage).TabPane1
         ElseIf TypeOf _certificate_control Is BS7909_6kVA_Tabpage Then
