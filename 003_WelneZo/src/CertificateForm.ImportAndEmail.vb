@@ -132,6 +132,8 @@ Partial Public Class CertificateForm
                 CType(_certificate_control, EIC_TabPages).SetToMobileEOM(x)
             ElseIf TypeOf (_certificate_control) Is EIC_TabPages_22 Then
                 CType(_certificate_control, EIC_TabPages_22).SetToMobileEOM(x)
+            ElseIf TypeOf (_certificate_control) Is EIC_TabPages_26 Then
+                CType(_certificate_control, EIC_TabPages_26).SetToMobileEOM(x)
             End If
         ElseIf TypeOf (_certificate_control) Is MW_TabPages OrElse TypeOf (_certificate_control) Is MW_TabPages_22 OrElse TypeOf (_certificate_control) Is MW_TabPages_26 Then
             Functions.SetXElementValue(x, "Type", Nothing, "MW", True)
@@ -312,6 +314,7 @@ Partial Public Class CertificateForm
     End Sub
     Private Sub ToolStripButtonEmail_Click(sender As Object, e As EventArgs) Handles ToolStripButtonEmail.Click
         Dim settings_key = Functions.ValitadeRegistry()
+        Try
         ' Seed the setting on first use so the read below never returns Nothing.
         If settings_key.GetValue("UK_Forms_EmailPdf") Is Nothing Then
             settings_key.SetValue("UK_Forms_EmailPdf", "your@email.com")
@@ -394,8 +397,10 @@ Partial Public Class CertificateForm
                                        MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
+        Finally
         ' The registry key is closed whether or not the dialog was confirmed.
         settings_key.Close()
+        End Try
     End Sub
 
 
