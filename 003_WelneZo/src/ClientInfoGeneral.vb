@@ -14,7 +14,7 @@ Public Class ClientInfoGeneral
     End Property
 
     Private Sub SimpleButton2_Click(sender As System.Object, e As System.EventArgs) Handles SimpleButton2.Click
-        Dim _c As New ClientsList
+        Using _c As New ClientsList
         _c.ActSelection = True
         If _c.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim row As DataSetUKForms.ClientRow = _c.GetSelection()
@@ -31,6 +31,7 @@ Public Class ClientInfoGeneral
             End If
 
         End If
+        End Using
     End Sub
 
     Public Sub Close()
