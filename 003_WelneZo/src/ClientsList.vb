@@ -162,13 +162,15 @@ Public Class ClientsList
                     If MessageBox.Show("All clients and their addresses will be removed!" & vbCrLf & vbCrLf & "Please confirm! This action cannot be undone!", "Warning!", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
                         UKForms.AddressTA.DeleteAll()
                         ClientTableAdapter.DeleteAll()
+                        Me.ClientTableAdapter.Fill(Me.DataSetUKForms1.Client)
                     End If
                 End If
                 Dim lines() As String = System.IO.File.ReadAllLines(ofd.FileName)
+                Dim importedCount As Integer = 0
                 For i = 0 To lines.Length - 1
                     If i > 0 Then
                         'proceed
-                        Dim cells() As String = lines(i).Split(",")
+                        Dim cells() As String = SplitCsvLine(lines(i))
                         ' Lines with fewer than 10 cells are skipped. Cells after the tenth are
                         ' ignored.
                         If cells.Length >= 10 Then
@@ -181,11 +183,12 @@ Public Class ClientsList
                             ' left empty.
                             Dim cRow As DataSetUKForms.ClientRow = Me.DataSetUKForms1.Client.AddClientRow(ElectricalOMCommon.Functions.getGUID(False), cells(0), "", cells(5), cells(6), "", cells(7), cells(8), cells(1) & vbCrLf & cells(2) & vbCrLf & cells(3), "", "", "", "", cells(4), cells(9))
                             Me.ClientTableAdapter.Insert(cRow.ID, cRow.Description, cRow.ContactName, cRow.Tel, cRow.Mobile, cRow.Fax, cRow.Email, cRow.Website, cRow.Address1, cRow.Address2, cRow.Address3, cRow.City, cRow.County, cRow.PostCode, cRow.Notes)
+                            importedCount += 1
                         End If
                     End If
                 Next
                 GridView1.RefreshData()
-                MessageBox.Show("Records imported: " & (lines.Length - 1), "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("Records imported: " & importedCount, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
                 MessageBox.Show("Error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
@@ -193,6 +196,29 @@ Public Class ClientsList
             Cursor = Cursors.Default
         End If
     End Sub
+
+    Private Function SplitCsvLine(line As String) As String()
+        ' Splits on commas outside double quotes. The enclosing quotes are dropped and a doubled
+        ' quote inside them gives one quote character.
+        Dim cells As New System.Collections.Generic.List(Of String)
+        Dim current As New System.Text.StringBuilder
+        Dim inQuotes As Boolean = False
+        Dim prev As Char = Nothing
+        For Each c As Char In line
+            If c = """"c Then
+                If Not inQuotes AndAlso prev = """"c Then current.Append(c)
+                inQuotes = Not inQuotes
+            ElseIf c = ","c AndAlso Not inQuotes Then
+                cells.Add(current.ToString())
+                current.Clear()
+            Else
+                current.Append(c)
+            End If
+            prev = c
+        Next
+        cells.Add(current.ToString())
+        Return cells.ToArray()
+    End Function
 
     Private Sub PictureBoxCPCConfig_Click(sender As Object, e As EventArgs) Handles PictureBoxCPCConfig.Click
         MessageBox.Show("CSV format:" & vbCrLf & "Client, Address 1, Address 2, Address 3, Postcode, Telephone, Mobile, Email, Website, Notes", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
