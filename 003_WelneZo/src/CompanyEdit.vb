@@ -1,3 +1,5 @@
+Imports System.Linq
+
 Public Class CompanyEdit
     Private IsLoad As Boolean = False
     Private FromCancel As Boolean = False
@@ -17,8 +19,8 @@ Public Class CompanyEdit
     End Sub
 
     Private Sub AddressEdit_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Only top-level controls are walked; editors inside GroupBox1 get no handler.
-        For Each c As Control In Me.Controls
+        ' Top-level controls and the editors inside GroupBox1 are walked.
+        For Each c As Control In Me.Controls.Cast(Of Control)().Concat(GroupBox1.Controls.Cast(Of Control)())
             If TypeOf c Is DevExpress.XtraEditors.TextEdit Then
                 AddHandler DirectCast(c, DevExpress.XtraEditors.TextEdit).TextChanged, AddressOf IsSave
             ElseIf TypeOf c Is DevExpress.XtraEditors.CheckEdit Then
