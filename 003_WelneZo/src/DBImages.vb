@@ -3,6 +3,15 @@ Imports ElectricalOMCommon
 Imports DevExpress.XtraEditors
 Public Class DBImages
     Private _dbtest As DBTest
+    Private ReadOnly _ownImages As New List(Of Image)
+
+    ' Shows an image made by this form and releases the one it replaces if this form made that too.
+    Private Sub SetOwnImage(pe As DevExpress.XtraEditors.PictureEdit, bmp As Image)
+        Dim old = pe.Image
+        pe.Image = bmp
+        _ownImages.Add(bmp)
+        If old IsNot Nothing AndAlso _ownImages.Remove(old) Then old.Dispose()
+    End Sub
 
     Public Sub _init(dbt As DBTest)
         _dbtest = dbt
@@ -69,12 +78,12 @@ Public Class DBImages
             ' Rotates a copy, so the image it came from is never altered.
             Dim bmp = New Bitmap(PictureEdit1.Image)
             bmp.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            PictureEdit1.Image = bmp
+            SetOwnImage(PictureEdit1, bmp)
         End If
         If sender Is ButtonRotate2 AndAlso PictureEdit2.Image IsNot Nothing Then
             Dim bmp = New Bitmap(PictureEdit2.Image)
             bmp.RotateFlip(RotateFlipType.Rotate90FlipNone)
-            PictureEdit2.Image = bmp
+            SetOwnImage(PictureEdit2, bmp)
         End If
     End Sub
 
@@ -84,11 +93,11 @@ Public Class DBImages
         If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Try
                 ' A file that cannot be loaded is ignored and the picture stays as it was.
-                Dim bmp = New Bitmap(ofd.FileName)
+                Dim bmp = New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(ofd.FileName)))
                 If sender Is ButtonSelect1 Then
-                    PictureEdit1.Image = bmp
+                    SetOwnImage(PictureEdit1, bmp)
                 ElseIf sender Is ButtonSelect2 Then
-                    PictureEdit2.Image = bmp
+                    SetOwnImage(PictureEdit2, bmp)
                 End If
             Catch ex As Exception
 
