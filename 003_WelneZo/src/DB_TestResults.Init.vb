@@ -197,6 +197,11 @@ Partial Public Class DB_TestResults
         ElseIf TypeOf c Is BS7909_G1 Then
             ConductedT.VisibleIndex = ct
             Other.VisibleIndex = o
+            ConductedT.Visible = True
+            Other.Visible = True
+            Fixed.Visible = True
+            Adjust.Visible = True
+            Final_Circuit.Visible = True
             RCDCircuitScheduleToolStripMenuItem.Visible = False
             OnlyDesignDetailsToolStripMenuItem.Visible = False
             DesignScheduleSelectedToolStripMenuItem.Visible = False
