@@ -89,7 +89,7 @@ Partial Public Class DB_TestResults
                         End If
                     ElseIf e1.CellValue = Functions.XSymbol 'x
                         ' Only condition reports use LIM, and Final_Circuit never does. On a
-                        ' condition report Final_Circuit left at X stays X.
+                        ' condition report Final_Circuit goes from X to N/A.
                         If TypeOf _cert Is ElectricalInstallationConditionReport Then
                             If e1.Column Is Polarity Then
                                 event_row.Polarity = "LIM" 'lim
@@ -97,6 +97,8 @@ Partial Public Class DB_TestResults
                                 event_row.RCD_test = "LIM" 'lim
                             ElseIf e1.Column Is AFDD Then
                                 event_row.AFDD = "LIM" 'lim
+                            ElseIf e1.Column Is Final_Circuit Then
+                                event_row.Final_Circuit = "N/A" 'n/a
                             End If
                         Else
                             If e1.Column Is Polarity Then
@@ -160,9 +162,9 @@ Partial Public Class DB_TestResults
                     If event_row.HasGeneralLimitation = False Then
                         ' e1.CellValue still holds the value from before this click, because the
                         ' row fields were changed above, not the event args. So this prompt
-                        ' appears when the cell showed LIM as the click began, and by then the row
-                        ' already holds N/A.
-                        If e1.CellValue IsNot Nothing AndAlso e1.CellValue.ToString.Length > 0 AndAlso e1.CellValue.ToString.ToLower = "lim" Then
+                        ' appears when the cell showed X on a condition report as the click began,
+                        ' and by then the row already holds LIM.
+                        If e1.CellValue IsNot Nothing AndAlso e1.CellValue.ToString = Functions.XSymbol AndAlso TypeOf _cert Is ElectricalInstallationConditionReport AndAlso e1.Column IsNot Final_Circuit Then
                             Dim frm As New AutoLim
                             If MessageBox.Show("Set LIMitation?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes AndAlso frm.ShowDialog = Windows.Forms.DialogResult.OK Then
 
@@ -455,7 +457,7 @@ Partial Public Class DB_TestResults
 
                                 If map.ContainsKey(DBt.db.Name) Then
                                     Dim DBtnew As DBTest = map(DBt.db.Name)
-                                    DBtnew.SetAssignment(DBtnew.db)
+                                    DBtnew.SetAssignment(DBt.db)
                                 Else
 
                                     Dim DBtnew = DBt.Clone(DBt.db, DBt.Certificate)
@@ -503,10 +505,9 @@ Partial Public Class DB_TestResults
 
         Next
 
-        ' Sorting runs only if the combo still had items from before this refresh, because it is
-        ' cleared afterwards. The comparer subtracts the two values, so values 3 and 7 give -4 and
-        ' the test with 3 comes first.
-        If ComboboxDBs.Items.Count > 0 Then
+        ' Both lists are sorted before the combo is cleared and refilled. The comparer subtracts
+        ' the two values, so values 3 and 7 give -4 and the test with 3 comes first.
+        If _cert IsNot Nothing Then
             Dim DBLIST = _cert.getDBTests
             If DBLIST.Count > 0 Then DBLIST.Sort(
             Function(x As DBTest, y As DBTest)
