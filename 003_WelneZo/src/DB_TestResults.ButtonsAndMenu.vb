@@ -471,6 +471,10 @@ Partial Public Class DB_TestResults
             If _dbtest.DBRows IsNot Nothing AndAlso _dbtest.DBRows.Count > 0 Then
                 If sender Is ToolStripMenuItemPasteReplace Then
                     ' Replace keeps the target's circuit number and position.
+                    If _dbtest.DBRows(index).IsLocked Then
+                        MessageBox.Show("The row is locked. Please unlock the row to allow editing...", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        Exit Sub
+                    End If
                     row.CircuitNo = _dbtest.DBRows(index).CircuitNo
                     _dbtest.DBRows.RemoveAt(index)
                     _dbtest.DBRows.Insert(index, row)
