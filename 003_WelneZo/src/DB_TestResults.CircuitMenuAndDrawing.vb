@@ -142,7 +142,7 @@ Partial Public Class DB_TestResults
                 If _dbtest.Phase = 1 Then
                     _dbtest.DBRows(iSelectedRow).CircuitNo = (iSelectedRow + 1) & "." & lphase
                     circuitNo = iSelectedRow + 1
-                Else
+                ElseIf _dbtest.DBRows(iSelectedRow).CircuitNo IsNot Nothing Then
                     ' On a three phase board the existing leading number and its separator are
                     ' kept, and only the text after the separator is replaced. Example: "4\L1" set
                     ' to TP gives "4\TP". The separators are tried in the order . \ / -, and the
@@ -245,6 +245,7 @@ Partial Public Class DB_TestResults
             df.Observations1.GridView1.FocusedRowHandle = row.Observations.Count - 1
 
             df.ShowDialog(Me)
+            df.Dispose()
             _certificate_form.SetNeedsSave(Nothing, Nothing)
         End If
     End Sub
@@ -548,11 +549,12 @@ Partial Public Class DB_TestResults
             If x >= 0 AndAlso _dbtest.DBRows.Count > x Then
                 If _dbtest.DBRows(x).NotTested Then
                     Dim rc As Rectangle = e.Bounds
-                    Dim drawFormat As New StringFormat
-                    drawFormat.FormatFlags = StringFormatFlags.NoWrap
-                    drawFormat.Trimming = StringTrimming.EllipsisPath
-                    drawFormat.Alignment = StringAlignment.Center
-                    e.Appearance.DrawString(e.Cache, "N/A", rc, drawFormat)
+                    Using drawFormat As New StringFormat
+                        drawFormat.FormatFlags = StringFormatFlags.NoWrap
+                        drawFormat.Trimming = StringTrimming.EllipsisPath
+                        drawFormat.Alignment = StringAlignment.Center
+                        e.Appearance.DrawString(e.Cache, "N/A", rc, drawFormat)
+                    End Using
                     e.Handled = True
                 End If
             End If
@@ -600,6 +602,8 @@ Partial Public Class DB_TestResults
             d.ListBox1.Items.Clear()
             d.Dispose()
             _certificate_form.SetNeedsSave(Nothing, Nothing)
+        Else
+            d.Dispose()
         End If
     End Sub
 End Class
