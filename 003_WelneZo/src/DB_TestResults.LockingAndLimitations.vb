@@ -33,8 +33,9 @@ Partial Public Class DB_TestResults
             End If
         Else
             Dim rowhandle As Integer = BandedGridView1.FocusedRowHandle
-            ' Every row is cleared here, because IsLocked is not checked in this loop.
+            ' Every unlocked row is cleared here. Locked rows are skipped.
             For Each row As DBRow In _dbtest.DBRows
+                If row.IsLocked Then Continue For
                 row.ClearTestResults("", True)
             Next
             FillDb(_dbtest, False)
