@@ -51,7 +51,7 @@ Public Class DatabaseSettings
             ' This is the fallback source folder when the registry holds no folder yet. The
             ' current database is copied from here.
             Dim UK_Forms_Folder As String = Directories.Dir.UKDataFormsData.ToString
-            Dim RegCU As RegistryKey = Functions.ValitadeRegistry()
+            Using RegCU As RegistryKey = Functions.ValitadeRegistry()
             If RegCU.GetValue("UK_Forms_UseFolder") IsNot Nothing Then
                 UK_Forms_UseFolder = RegCU.GetValue("UK_Forms_UseFolder")
             End If
@@ -95,7 +95,9 @@ Public Class DatabaseSettings
                     ' instead of aborting Save. The GUID in the name stops an earlier backup from
                     ' being overwritten.
                     Try
-                        File.Copy(TextBoxExFolderDatabase.Tag & fileName, TextBoxExFolderDatabase.Tag & fileName & "." & Functions.getGUID(True) & ".bckeomdb", True)
+                        If File.Exists(TextBoxExFolderDatabase.Tag & fileName) Then
+                            File.Copy(TextBoxExFolderDatabase.Tag & fileName, TextBoxExFolderDatabase.Tag & fileName & "." & Functions.getGUID(True) & ".bckeomdb", True)
+                        End If
                     Catch ex As Exception
                         backupResult = False
                     End Try
@@ -122,6 +124,7 @@ Public Class DatabaseSettings
                     cancelExit = True
                 End If
             End If
+            End Using
         Catch ex As Exception
             ' Errors are only reported here, so OK still closes the dialog with DialogResult.OK.
             MessageBox.Show("Error saving database folder: " & vbCrLf & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -183,6 +186,7 @@ Public Class DatabaseSettings
                 GlobalData.UK_Forms_Folder_Use_Relative = CheckBoxUseRelativePath.Checked
             End If
         End If
+        RegCU.Close()
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
