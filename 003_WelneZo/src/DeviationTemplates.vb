@@ -104,7 +104,7 @@ Public Class DeviationTemplates
 
 
     ''' <summary>
-    ''' A missing file leaves an empty list. A missing attribute loads as Nothing. If parsing fails
+    ''' A missing file leaves an empty list. A missing attribute loads as "". If parsing fails
     ''' part-way, the items read before the error stay in the list.
     ''' </summary>
     Sub LoadDeviations()
@@ -114,9 +114,9 @@ Public Class DeviationTemplates
                 Dim xmlDoc As XDocument = XDocument.Load(GlobalData.UKFroms_DeviationsFile)
                 For Each xmlElement1 As XElement In xmlDoc.Root.Elements
                     Dim item As New EmergencyLightingDeviation
-                    item.Declaration = xmlElement1.Attribute("Declaration")
-                    item.ClauseNo = xmlElement1.Attribute("ClauseNo")
-                    item.Details = xmlElement1.Attribute("Details")
+                    item.Declaration = If(CStr(xmlElement1.Attribute("Declaration")), "")
+                    item.ClauseNo = If(CStr(xmlElement1.Attribute("ClauseNo")), "")
+                    item.Details = If(CStr(xmlElement1.Attribute("Details")), "")
                     Deviations.Add(item)
                 Next
             Catch ex As Exception
@@ -211,7 +211,7 @@ Public Class DeviationTemplates
         If MessageBox.Show("Continue remove item?", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> DialogResult.Cancel Then
             Try
                 If Deviations.Count > 0 AndAlso GridView1.FocusedRowHandle >= 0 Then
-                    Deviations.RemoveAt(GridView1.FocusedRowHandle)
+                    Deviations.Remove(CType(GridView1.GetFocusedRow(), EmergencyLightingDeviation))
                     GridControl1.RefreshDataSource()
                     GridControl1.DataSource = New BindingList(Of EmergencyLightingDeviation)(Deviations.ToArray)
                 End If
@@ -279,9 +279,9 @@ Public Class DeviationTemplates
                 Dim xmlDoc As XDocument = XDocument.Load(dialog.FileName)
                 For Each xmlElement1 As XElement In xmlDoc.Root.Elements
                     Dim item As New EmergencyLightingDeviation
-                    item.Declaration = xmlElement1.Attribute("Declaration")
-                    item.ClauseNo = xmlElement1.Attribute("ClauseNo")
-                    item.Details = xmlElement1.Attribute("Details")
+                    item.Declaration = If(CStr(xmlElement1.Attribute("Declaration")), "")
+                    item.ClauseNo = If(CStr(xmlElement1.Attribute("ClauseNo")), "")
+                    item.Details = If(CStr(xmlElement1.Attribute("Details")), "")
                     Deviations.Add(item)
                 Next
                 SaveDeviations()
@@ -295,32 +295,32 @@ Public Class DeviationTemplates
 
     Private Sub ToolStripButtonMoveUp_Click(sender As Object, e As EventArgs) Handles ToolStripButtonMoveUp.Click
         GridView1.CloseEditor()
-        ' The data source index is the row's position in the bound list. When that list is the
-        ' full copy, it matches the item's index in Deviations.
-        Dim ActualRowHandle As Integer = GridView1.GetDataSourceRowIndex(GridView1.FocusedRowHandle)
+        ' The bound list may be a filtered copy, so the focused template is looked up in
+        ' Deviations by reference.
+        Dim ActualRowHandle As Integer = Deviations.IndexOf(CType(GridView1.GetFocusedRow(), EmergencyLightingDeviation))
         ' Index 0 is already first, so moving up stops there.
         If ActualRowHandle > 0 Then
             Dim item = Deviations(ActualRowHandle)
             Deviations.Remove(item)
             Deviations.Insert(ActualRowHandle - 1, item)
             GridControl1.RefreshDataSource()
-            GridControl1.DataSource = New BindingList(Of EmergencyLightingDeviation)(Deviations.ToArray)
+            Filter()
             ' Focus moves to the new position, so repeated clicks keep moving the same template.
-            GridView1.FocusedRowHandle = ActualRowHandle - 1
+            GridView1.FocusedRowHandle = GridView1.GetRowHandle(CType(GridControl1.DataSource, BindingList(Of EmergencyLightingDeviation)).IndexOf(item))
         End If
     End Sub
 
     Private Sub ToolStripButtonDown_Click(sender As Object, e As EventArgs) Handles ToolStripButtonDown.Click
         GridView1.CloseEditor()
-        Dim ActualRowHandle As Integer = GridView1.GetDataSourceRowIndex(GridView1.FocusedRowHandle)
+        Dim ActualRowHandle As Integer = Deviations.IndexOf(CType(GridView1.GetFocusedRow(), EmergencyLightingDeviation))
         ' The last index, Count - 1, cannot move further down.
         If ActualRowHandle < Deviations.Count - 1 Then
             Dim item = Deviations(ActualRowHandle)
             Deviations.Remove(item)
             Deviations.Insert(ActualRowHandle + 1, item)
             GridControl1.RefreshDataSource()
-            GridControl1.DataSource = New BindingList(Of EmergencyLightingDeviation)(Deviations.ToArray)
-            GridView1.FocusedRowHandle = ActualRowHandle + 1
+            Filter()
+            GridView1.FocusedRowHandle = GridView1.GetRowHandle(CType(GridControl1.DataSource, BindingList(Of EmergencyLightingDeviation)).IndexOf(item))
         End If
     End Sub
 End Class
