@@ -389,6 +389,8 @@ Public Class EICR_Page1_26
             C_Occupier.Text = x.Attribute("Report_installationOccupier").Value
             C_Address.Text = x.Attribute("Report_installationAddress").Value
             C_PostCode.Text = x.Attribute("Report_installationPostcode").Value
+            Check_Other.Checked = Not CBool(x.Attribute("Report_premiseDomestic").Value) AndAlso Not CBool(x.Attribute("Report_premiseCommercial").Value) AndAlso
+                                  Not CBool(x.Attribute("Report_premiseIndustrial").Value)
             Check_Domestic.Checked = CBool(x.Attribute("Report_premiseDomestic").Value)
             Check_Commercial.Checked = CBool(x.Attribute("Report_premiseCommercial").Value)
             Check_Industrial.Checked = CBool(x.Attribute("Report_premiseIndustrial").Value)
@@ -438,7 +440,7 @@ Public Class EICR_Page1_26
             SetXElementValue(x, "Report_clientPostcode", Nothing, TextEditPostCode.Text, True)
             SetXElementValue(x, "Report_purpose", Nothing, PurposeOfTheInstallation.Text, True)
             SetXElementValue(x, "Report_inspectionDate", Nothing, B_DatesInspection.Text, True)
-            SetXElementValue(x, "Report_inspectionDateUnknown", Nothing, "", True)
+            SetXElementValue(x, "Report_inspectionDateUnknown", Nothing, B_DatesInspection.Text = "Unknown", True)
             SetXElementValue(x, "Report_installationOccupier", Nothing, C_Occupier.Text, True)
             SetXElementValue(x, "Report_installationAddress", Nothing, C_Address.Text, True)
             SetXElementValue(x, "Report_installationPostcode", Nothing, C_PostCode.Text, True)
@@ -452,7 +454,7 @@ Public Class EICR_Page1_26
             SetXElementValue(x, "Report_alterationYears", Nothing, C_EvidenceYears.Text, True)
             Try
                 ' The date is written in the current culture's short date format.
-                SetXElementValue(x, "C_Date_Prev_Inspection", Nothing, C_Date_Prev_Inspection.DateTime.ToShortDateString, True)
+                SetXElementValue(x, "Report_lastInspectionDate", Nothing, C_Date_Prev_Inspection.DateTime.ToShortDateString, True)
             Catch ex As Exception
 
             End Try
