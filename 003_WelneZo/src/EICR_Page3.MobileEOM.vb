@@ -112,7 +112,7 @@ Partial Public Class EICR_Page3
 
     ''' <summary>
     ''' Writes every field back into the same element, including contractor details whether or not
-    ''' they were filled from the export. Any exception stops the remaining writes silently, and
+    ''' they were filled from the export. Any exception stops the remaining writes and shows the error, and
     ''' attributes already set stay in x.
     ''' </summary>
     Public Sub SetToMobileEOM(x As XElement)
@@ -185,7 +185,7 @@ Partial Public Class EICR_Page3
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
