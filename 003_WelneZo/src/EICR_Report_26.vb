@@ -77,15 +77,19 @@ Partial Public Class EICR_Report_26
         ' Status is compared late-bound, so an empty Status value counts as False and prints as
         ' unsatisfactory.
         If Parameters("Status").Value = False Then
-            ' Lines are only ever hidden here, never shown again. Both strike pairs must start
-            ' visible for the untaken branch to leave its strikes on the page.
+            ' Each branch hides one strike pair and shows the other, so the untaken branch
+            ' leaves its strikes on the page on every print.
             XrLineUnsutisf1.Visible = False
             XrLineUnsutisf2.Visible = False
+            XrLineSatif1.Visible = True
+            XrLineSatif2.Visible = True
             XrLabelS1.BackColor = System.Drawing.Color.Red
             XrLabelS2.BackColor = System.Drawing.Color.Red
         Else
             XrLineSatif1.Visible = False
             XrLineSatif2.Visible = False
+            XrLineUnsutisf1.Visible = True
+            XrLineUnsutisf2.Visible = True
             XrLabelS1.BackColor = System.Drawing.Color.Lime
             XrLabelS2.BackColor = System.Drawing.Color.Lime
         End If
