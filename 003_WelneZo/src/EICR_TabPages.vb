@@ -233,6 +233,7 @@ Public Class EICR_TabPages
                             frm.Init(tp, item, _parent._ukforms)
                             pdfs.Add(tp.print(True))
                         End If
+                        frm.Dispose()
 
                     End If
                 Next
