@@ -144,7 +144,7 @@ Public Class EICR_TabPages_26
         ' Page number where the board results start: schedule pages plus observation subreport
         ' pages plus the 3 fixed report pages, plus each board schedule below. E.g. 2 + 1 + 3 = 6,
         ' and 3 board pages give "6 - 8".
-        Dim iStartpages As Integer = r.XrSubreport1.ReportSource.Pages.Count + r.XrSubreport2.ReportSource.Pages.Count + 3
+        Dim iStartpages As Integer = If(r.XrSubreport1.Visible AndAlso r.XrSubreport1.ReportSource IsNot Nothing, r.XrSubreport1.ReportSource.Pages.Count, 0) + r.XrSubreport2.ReportSource.Pages.Count + 3
         For Each l In lista
             iStartpages += l.ReportSource.Pages.Count
         Next
@@ -218,11 +218,14 @@ Public Class EICR_TabPages_26
                                 ' Silent print returns the file path without showing a viewer, so
                                 ' it can be merged below.
                                 ObservationPdfs.add(tp.print(True))
+                                tp.Dispose()
                             ElseIf TypeOf cb Is MinorWorksCertificate Then
                                 Dim tp As New MW_TabPages
                                 cert.Init(tp, cb, _parent._ukforms)
                                 ObservationPdfs.add(tp.print(True))
+                                tp.Dispose()
                             End If
+                            cert.Dispose()
                         End If
 
                     End If
