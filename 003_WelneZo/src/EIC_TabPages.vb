@@ -173,11 +173,12 @@ Public Class EIC_TabPages
             ' Pages taken from other reports would otherwise keep their own numbering.
             Report.PrintingSystem.ContinuousPageNumbering = True
 
+            Dim f As New ReportViewerPdf
             Me.Cursor = Cursors.WaitCursor
+            Try
             ' A new GUID name per run keeps exports from overwriting each other.
             Dim reportFile = Directories.Dir.Reporting.ToString & getGUID(False) & ".pdf"
             Report.ExportToPdf(reportFile)
-            Dim f As New ReportViewerPdf
             f._allowprint = _main.Reportview1.allowprint
 
             Dim C_PDFs As New List(Of String)
@@ -215,7 +216,10 @@ Public Class EIC_TabPages
                 f.ShowDialog(Me)
             End If
 
-            f.Dispose()
+            Finally
+                Me.Cursor = Cursors.Default
+                f.Dispose()
+            End Try
 
 
             Return f.reportFile
