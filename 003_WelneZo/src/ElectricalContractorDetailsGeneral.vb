@@ -45,21 +45,22 @@ Public Class ElectricalContractorDetailsGeneral
     End Sub
 
     Private Sub SimpleButton3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SimpleButton3.Click
-        Dim form As New CompaniesList
-        form.ActSelection = True
-        form.CheckBoxFilterConstructors.Checked = True
-        ' Cancel or no selection keeps the typed values; the certificate changes only when Save
-        ' runs.
-        If form.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-            Dim dr As DataSetUKForms.CompanyRow = form.GetSelection
-            If dr IsNot Nothing Then
-                J_TradingTitle.Text = dr.Description
-                J_Address.Text = UKForms.GetAddress(dr)
-                J_Reg.Text = dr.RegNo
-                J_Tel.Text = dr.Tel
-                J_PostCode.Text = dr.PostCode
+        Using form As New CompaniesList
+            form.ActSelection = True
+            form.CheckBoxFilterConstructors.Checked = True
+            ' Cancel or no selection keeps the typed values; the certificate changes only when Save
+            ' runs.
+            If form.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                Dim dr As DataSetUKForms.CompanyRow = form.GetSelection
+                If dr IsNot Nothing Then
+                    J_TradingTitle.Text = dr.Description
+                    J_Address.Text = UKForms.GetAddress(dr)
+                    J_Reg.Text = dr.RegNo
+                    J_Tel.Text = dr.Tel
+                    J_PostCode.Text = dr.PostCode
+                End If
             End If
-        End If
+        End Using
     End Sub
 
 End Class
