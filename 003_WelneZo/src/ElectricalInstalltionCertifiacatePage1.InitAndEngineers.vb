@@ -111,7 +111,7 @@ Partial Class ElectricalInstalltionCertifiacatePage1
     ''' order.
     ''' </summary>
     Public Sub SetEngineer(combo As DevExpress.XtraEditors.ComboBoxEdit, index As Integer)
-        If index >= 0 Then
+        If index >= 0 AndAlso EngineersData IsNot Nothing Then
             Dim engineerRow As DataSetUKForms.EngineersRow = EngineersData.Rows(index)
             Dim useSign As DevExpress.XtraEditors.CheckEdit = Nothing
             If combo Is Designer_1 Then
