@@ -123,10 +123,10 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1
             If list.SelectionEngineer IsNot Nothing Then
                 Designer_1.Tag = ElectricalOMCommon.CertificateBase.getRelativeFilePath(list.SelectionEngineer._row.SignatureFile)
                 Try
-                    ' The sign-use box is only ever ticked here, never cleared. Picking an
-                    ' engineer with no signature file leaves an earlier tick in place. Any
+                    ' The sign-use box is ticked when the engineer's signature file exists and
+                    ' cleared when it does not. Any
                     ' exception from the check is ignored, and the box is left unchanged.
-                    If IO.File.Exists(ElectricalOMCommon.CertificateBase.getRelativeFilePath(list.SelectionEngineer._row.SignatureFile)) Then Design_1_Sign_Use.Checked = True
+                    Design_1_Sign_Use.Checked = IO.File.Exists(ElectricalOMCommon.CertificateBase.getRelativeFilePath(list.SelectionEngineer._row.SignatureFile))
                 Catch ex As Exception
 
                 End Try
