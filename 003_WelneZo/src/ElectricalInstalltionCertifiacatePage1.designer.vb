@@ -1002,8 +1002,8 @@ Partial Class ElectricalInstalltionCertifiacatePage1
         Designer_1_Date.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Designer_1_Date.Properties.DisplayFormat.FormatString = ""
         Designer_1_Date.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Designer_1_Date.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Designer_1_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Designer_1_Date.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Designer_1_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Designer_1_Date.Properties.Mask.UseMaskAsDisplayFormat = True
         Designer_1_Date.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Designer_1_Date.Size = New Size(137, 20)
