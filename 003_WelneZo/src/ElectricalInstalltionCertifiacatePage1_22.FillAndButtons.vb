@@ -148,6 +148,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 End If
             End If
         End If
+        FM.Dispose()
     End Sub
 
     ''' <summary>
@@ -186,6 +187,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 End If
             End If
         End If
+        FM.Dispose()
     End Sub
 
     ''' <summary>
@@ -223,6 +225,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 End If
             End If
         End If
+        FM.Dispose()
     End Sub
 
     ''' <summary>
@@ -260,6 +263,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 End If
             End If
         End If
+        FM.Dispose()
     End Sub
 
     ''' <summary>
@@ -285,6 +289,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 End Try
             End If
         End If
+        FM.Dispose()
     End Sub
 
     ''' <summary>
@@ -322,6 +327,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 End If
             End If
         End If
+        FM.Dispose()
     End Sub
 
     ''' <summary>
@@ -342,6 +348,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 DesignerConstructorInspector_2.Tag = ElectricalOMCommon.CertificateBase.getRelativeFilePath(FM.SelectionEngineer._row.SignatureFile)
             End If
         End If
+        FM.Dispose()
     End Sub
 
     Private Sub DesignerConstructorInspector_Reg_120_EditValueChanged(sender As System.Object, e As System.EventArgs) Handles DesignerConstructorInspector_Reg_120.EditValueChanged, Inspector_Reg_120.EditValueChanged, Constructor_Reg_120.EditValueChanged, Design_Reg_120.EditValueChanged, Design_Reg_411.EditValueChanged, MemoEditInstallationExtent.EditValueChanged
