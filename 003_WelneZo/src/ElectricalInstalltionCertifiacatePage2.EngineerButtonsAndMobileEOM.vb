@@ -25,6 +25,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2
                 Design_2_Reg.Text = rw.RegNo
             End If
         End If
+        cForm.Dispose()
     End Sub
 
     ''' <summary>
@@ -45,6 +46,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2
                 Construction_reg.Text = rw.RegNo
             End If
         End If
+        cForm.Dispose()
     End Sub
 
     ''' <summary>
@@ -64,6 +66,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2
                 Inspection_reg.Text = rw.RegNo
             End If
         End If
+        cForm.Dispose()
     End Sub
 
 
