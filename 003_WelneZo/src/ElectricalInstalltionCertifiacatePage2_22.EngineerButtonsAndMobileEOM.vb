@@ -224,8 +224,8 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2_22
     End Sub
     ''' <summary>
     ''' Writes this page back into the mobile record. The attribute names must match those read in
-    ''' FillMobileEOM, or the values will not round-trip. Any exception is swallowed with no
-    ''' message. Attributes after the failing call keep their old content in x.
+    ''' FillMobileEOM, or the values will not round-trip. Any exception is shown in a message
+    ''' box. Attributes after the failing call keep their old content in x.
     ''' </summary>
     Public Sub SetToMobileEOM(x As XElement)
         Try
@@ -305,7 +305,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2_22
             ElectricalOMCommon.Functions.SetXElementValue(x, "Report_inspectionRegNumber", Nothing, Inspection_reg.Text, True)
             ElectricalOMCommon.Functions.SetXElementValue(x, "Report_inspectionTelephoneNumber", Nothing, Inspection_tel.Text, True)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
