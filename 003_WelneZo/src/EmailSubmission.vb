@@ -60,9 +60,9 @@ Public Class EmailSubmission
     End Sub
 
     Public Function IsEmail(ByVal email As String) As Boolean
-        ' Static keeps one Regex for this form across calls. The pattern has no IgnoreCase option,
-        ' so addresses with capital letters do not match.
-        Static emailExpression As New Regex("^[_a-z0-9-]+(.[a-z0-9-]+)@[a-z0-9-]+(.[a-z0-9-]+)*(.[a-z]{2,4})$")
+        ' Static keeps one Regex for this form across calls. The pattern uses the IgnoreCase option,
+        ' so addresses with capital letters match.
+        Static emailExpression As New Regex("^[_a-z0-9-]+(.[a-z0-9-]+)*@[a-z0-9-]+(\.[a-z0-9-]+)*(\.[a-z]{2,})$", RegexOptions.IgnoreCase)
         If emailExpression.IsMatch(email) Then
             Return True
         Else
