@@ -186,10 +186,10 @@ Public NotInheritable Class EmergencyLighting3_Records2025_report
 		If sign IsNot Nothing Then
 			' Image.FromStream needs its stream to stay open, so the image is copied into a
 			' new Bitmap before the Using block disposes the stream.
-			Using s = New System.IO.MemoryStream(sign)
+			Using s = New System.IO.MemoryStream(sign), img = Image.FromStream(s)
 				' Cell 1 is the value column beside the "Signature" label.
 				row.Cells(1).Controls.Add(New XRPictureBox() With {
-					.ImageSource = New ImageSource(New Bitmap(Image.FromStream(s))),
+					.ImageSource = New ImageSource(New Bitmap(img)),
 					.Sizing = ImageSizeMode.ZoomImage,
 					.Borders = BorderSide.None,
 					.LocationF = New PointF(2, 2),
