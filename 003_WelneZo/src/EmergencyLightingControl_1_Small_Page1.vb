@@ -70,14 +70,14 @@ Public Class EmergencyLightingControl_1_Small_Page1
 
         c.NextInspection = I_NextInspection.Text
 
-        _cert.Accept_name = Designer_1.Text
-        _cert.Accept_possition = Position_1.Text
-        _cert.Accept1_Sign_use = Design_1_Sign_Use.Checked
+        c.Accept_name = Designer_1.Text
+        c.Accept_possition = Position_1.Text
+        c.Accept1_Sign_use = Design_1_Sign_Use.Checked
         ' Tag carries the signature file path chosen in the engineer list, so the path travels
         ' with the certificate between load and save.
-        _cert.Accept_Sign_File = Designer_1.Tag
+        c.Accept_Sign_File = Designer_1.Tag
         ' Stored as a short date string, so its format follows the current culture.
-        _cert.Accept_Date = Designer_1_Date.DateTime.ToShortDateString
+        c.Accept_Date = Designer_1_Date.DateTime.ToShortDateString
     End Sub
 
 
@@ -89,7 +89,7 @@ Public Class EmergencyLightingControl_1_Small_Page1
 
     Private Sub ToolStripButton_AddTemplate_Click(sender As Object, e As EventArgs) Handles ToolStripButton_AddTemplate.Click
         EmergencyLightingDeviations1.GridView1.CloseEditor()
-        Dim frm As New DeviationTemplates
+        Using frm As New DeviationTemplates
         frm._certficate = _cert
 
         If frm.ShowDialog(Me) = DialogResult.OK Then
@@ -117,6 +117,7 @@ Public Class EmergencyLightingControl_1_Small_Page1
                 Next
             End If
         End If
+        End Using
     End Sub
 
     Private Sub ToolStripButton_Remove_Click(sender As Object, e As EventArgs) Handles ToolStripButton_Remove.Click
@@ -140,7 +141,7 @@ Public Class EmergencyLightingControl_1_Small_Page1
     End Sub
 
     Private Sub SimpleButtonEnginner1_Click(sender As Object, e As EventArgs) Handles SimpleButtonEnginner1.Click
-        Dim frm As New EngineersList
+        Using frm As New EngineersList
         frm.ActSelection = True
         If frm.ShowDialog() = DialogResult.OK Then
             If frm.GetSelection IsNot Nothing Then
@@ -163,5 +164,6 @@ Public Class EmergencyLightingControl_1_Small_Page1
             End If
 
         End If
+        End Using
     End Sub
 End Class
