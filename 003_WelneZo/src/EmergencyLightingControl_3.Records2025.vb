@@ -290,10 +290,11 @@ Public Class EmergencyLightingControl_3_Records2025
         ' Locked or uninitialised certificates return Nothing, so every pick does nothing.
         If _cert Is Nothing OrElse _cert.IsLocked Then Return Nothing
 
-        Dim frm_cer As New EngineersList() With {.ActSelection = True}
-        If frm_cer.ShowDialog(Me) = DialogResult.OK Then
-            Return frm_cer.GetSelection()
-        End If
+        Using frm_cer As New EngineersList() With {.ActSelection = True}
+            If frm_cer.ShowDialog(Me) = DialogResult.OK Then
+                Return frm_cer.GetSelection()
+            End If
+        End Using
 
         Return Nothing
     End Function
@@ -550,10 +551,18 @@ Public Class EmergencyLightingControl_3_Records2025
     End Sub
 
     Public Sub SetLock(locked As Boolean)
-        ' Only the grids are made read-only here; the toolbar actions and engineer pickers check
-        ' _cert.IsLocked themselves.
+        ' The grids and the detail editors are made read-only here; the toolbar actions and
+        ' engineer pickers check _cert.IsLocked themselves.
         For Each g In {_gridModifications, _gridTests, _gridFaults}
             CType(g.MainView, GridView).OptionsBehavior.Editable = Not locked
+        Next
+        For Each edit In _edits.Values
+            edit.Properties.ReadOnly = locked
+        Next
+        _mode.Properties.ReadOnly = locked
+        _automatic.Properties.ReadOnly = locked
+        For Each c In {_excludeModifications, _excludeTests, _excludeFaults, _competentSignUse}
+            c.Properties.ReadOnly = locked
         Next
     End Sub
 
