@@ -159,11 +159,13 @@ Public Class EmergencyLightingControl_3_Inspection_Page1
                 Position_1.Text = f.GetSelection.Qualification
                 If f.SelectionEngineer() IsNot Nothing Then
                     ' The Tag gets the path even when the file is missing. "Use" is only ticked
-                    ' when the file exists and is never cleared here.
+                    ' when the file exists and is cleared otherwise.
                     Designer_1.Tag = f.SelectionEngineer()._row.SignatureFile
                     Try
                         If IO.File.Exists(f.SelectionEngineer()._row.SignatureFile) Then
                             Design_1_Sign_Use.Checked = True
+                        Else
+                            Design_1_Sign_Use.Checked = False
                         End If
                     Catch ex As Exception
 
