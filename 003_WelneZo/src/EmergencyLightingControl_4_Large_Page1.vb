@@ -75,13 +75,13 @@ Public Class EmergencyLightingControl_4_Large_Page1
 
         c.NextInspection = I_NextInspection.Text
 
-        _cert.Accept_name = Designer_1.Text
-        _cert.Accept_possition = Position_1.Text
-        _cert.Accept1_Sign_use = Design_1_Sign_Use.Checked
-        _cert.Accept_Sign_File = Designer_1.Tag
+        c.Accept_name = Designer_1.Text
+        c.Accept_possition = Position_1.Text
+        c.Accept1_Sign_use = Design_1_Sign_Use.Checked
+        c.Accept_Sign_File = Designer_1.Tag
         ' The round trip through the short date string drops the time of day. For example, a value
         ' of 14:30 on a given day is stored as midnight of that day.
-        _cert.Accept_Date = CDate(Designer_1_Date.DateTime.ToShortDateString)
+        c.Accept_Date = CDate(Designer_1_Date.DateTime.ToShortDateString)
 
     End Sub
 
@@ -103,7 +103,7 @@ Public Class EmergencyLightingControl_4_Large_Page1
     Private Sub ToolStripButton_AddTemplate_Click(sender As Object, e As EventArgs) Handles ToolStripButton_AddTemplate.Click
         EmergencyLightingDeviations1.GridView1.CloseEditor()
 
-        Dim f As New DeviationTemplates
+        Using f As New DeviationTemplates
         f._certficate = _cert
         If f.ShowDialog(Me) = DialogResult.OK Then
             ' With Update set, the focused deviation takes the focused template's text. Otherwise
@@ -132,6 +132,7 @@ Public Class EmergencyLightingControl_4_Large_Page1
 
             reload()
         End If
+        End Using
     End Sub
 
     Private Sub ToolStripButton_Remove_Click(sender As Object, e As EventArgs) Handles ToolStripButton_Remove.Click
@@ -158,7 +159,7 @@ Public Class EmergencyLightingControl_4_Large_Page1
 
 
     Private Sub SimpleButtonEnginner1_Click(sender As Object, e As EventArgs) Handles SimpleButtonEnginner1.Click
-        Dim f As New EngineersList
+        Using f As New EngineersList
         f.ActSelection = True
         If f.ShowDialog = DialogResult.OK Then
             If f.GetSelection IsNot Nothing Then
@@ -224,5 +225,6 @@ Public Class EmergencyLightingControl_4_Large_Page1
                 End If
             End If
         End If
+        End Using
     End Sub
 End Class
