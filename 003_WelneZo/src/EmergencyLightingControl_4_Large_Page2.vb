@@ -125,12 +125,14 @@ Public Class EmergencyLightingControl_4_Large_Page2
 
             If Not form.SelectionEngineer() Is Nothing Then
 
-                ' The path is stored even if the file is missing. Use is only ever ticked here,
-                ' never cleared, and any exception leaves it as it was.
+                ' The path is stored even if the file is missing. Use is ticked only when the file
+                ' exists, and any exception leaves it as it was.
                 Designer_1.Tag = form.SelectionEngineer._row.SignatureFile
                 Try
                     If System.IO.File.Exists(form.SelectionEngineer._row.SignatureFile) Then
                         Design_1_Sign_Use.Checked = True
+                    Else
+                        Design_1_Sign_Use.Checked = False
                     End If
                 Catch ex As Exception
 
@@ -160,6 +162,8 @@ Public Class EmergencyLightingControl_4_Large_Page2
                 Try
                     If System.IO.File.Exists(form.SelectionEngineer._row.SignatureFile) Then
                         Review_Sing_use.Checked = True
+                    Else
+                        Review_Sing_use.Checked = False
                     End If
                 Catch ex As Exception
 
