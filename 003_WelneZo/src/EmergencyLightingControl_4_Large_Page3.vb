@@ -96,7 +96,7 @@ Public Class EmergencyLightingControl_4_Large_Page3
     Public Sub reload()
     End Sub
 	Private Sub SimpleButtonEnginner1_Click(sender As Object, e As EventArgs) Handles SimpleButtonEnginner1.Click
-		Dim ec As New EngineersList
+		Using ec As New EngineersList
 		ec.ActSelection = True
 		If ec.ShowDialog() = DialogResult.OK Then
 			' With no selection, the fields stay as they were.
@@ -119,12 +119,13 @@ Public Class EmergencyLightingControl_4_Large_Page3
 				End If
 			End If
 		End If
+		End Using
 	End Sub
 	''' <summary>
 	''' Same as the installer button, but fills the reviewer fields.
 	''' </summary>
 	Private Sub SimpleButtonRenew_Click(sender As Object, e As EventArgs) Handles SimpleButtonRenew.Click
-		Dim ec As New EngineersList
+		Using ec As New EngineersList
 		ec.ActSelection = True
 		If ec.ShowDialog() = DialogResult.OK Then
 			If ec.GetSelection IsNot Nothing Then
@@ -143,6 +144,7 @@ Public Class EmergencyLightingControl_4_Large_Page3
 				End If
 			End If
 		End If
+		End Using
 	End Sub
 #End Region
 End Class
