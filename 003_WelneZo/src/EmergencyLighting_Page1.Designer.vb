@@ -388,8 +388,8 @@ Partial Class EmergencyLighting_Page1
         Me.TestedDate.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Delete)})
         Me.TestedDate.Properties.DisplayFormat.FormatString = ""
         Me.TestedDate.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.TestedDate.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.[Custom]
+        Me.TestedDate.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.TestedDate.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.TestedDate.Size = New System.Drawing.Size(137, 22)
         Me.TestedDate.TabIndex = 71
