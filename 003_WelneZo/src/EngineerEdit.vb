@@ -32,17 +32,17 @@ Public Class EngineerEdit
                 Dim info As FileInfo = New FileInfo(ofd.FileName)
                 newFile = newFile & info.Extension()
                 System.IO.File.Copy(ofd.FileName, newFile)
-                ' If the relative path cannot be resolved or copied, the original absolute path is
+                ' If the relative path cannot be resolved or copied, the copy's absolute path is
                 ' stored instead.
                 Try
-                    Dim file As String = CertificateBase.getRelativeFilePath(ofd.FileName)
+                    Dim file As String = CertificateBase.getRelativeFilePath(newFile)
                     ' An existing file at the target is left as is.
                     If Not System.IO.File.Exists(file) Then
                         System.IO.File.Copy(ofd.FileName, file, True)
                     End If
                     BindingSource.DataSource().SignatureFile = file
                 Catch ex As Exception
-                    BindingSource.DataSource().SignatureFile = ofd.FileName
+                    BindingSource.DataSource().SignatureFile = newFile
                 End Try
                 RefreshImage()
                 IsSave()
@@ -63,11 +63,15 @@ Public Class EngineerEdit
     Public Sub RefreshImage()
         ' Cleared first, so a missing or unreadable file leaves an empty box. Load errors are
         ' swallowed.
+        Dim oldImage As System.Drawing.Image = PictureBox1.Image
         PictureBox1.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         Try
             Dim file As String = CertificateBase.getRelativeFilePath(BindingSource.DataSource().SignatureFile)
             If System.IO.File.Exists(file) Then
-                PictureBox1.Image = New System.Drawing.Bitmap(file)
+                Using src As New System.Drawing.Bitmap(file)
+                    PictureBox1.Image = New System.Drawing.Bitmap(src)
+                End Using
             End If
         Catch ex As Exception
 
@@ -139,7 +143,7 @@ Public Class EngineerEdit
 
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim EngineerInstumets As New EngineerInstumets
+        Using EngineerInstumets As New EngineerInstumets
         EngineerInstumets.r = BindingSource.DataSource()
         ' Default instruments are written only on OK. DataSource must be an EngineersRow.
         If EngineerInstumets.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
@@ -152,5 +156,6 @@ Public Class EngineerEdit
                 .DefaultInstrumentEarthingElectrode = EngineerInstumets.SearchLookUpEditElectrode.EditValue
             End With
         End If
+        End Using
     End Sub
 End Class
