@@ -64,9 +64,10 @@ Public Class EngineerInstumets
     End Sub
 
     Private Sub SearchLookUpEditEngineers_EditValueChanged(sender As Object, e As EventArgs) Handles SearchLookUpEditEngineers.EditValueChanged
-        ' r is looked up only while it is Nothing, so later selections keep the first row found.
+        ' r is looked up again whenever the selected engineer differs from it.
         ' No match leaves the editors unchanged.
-        If r Is Nothing Then
+        If r Is Nothing OrElse CStr(r.ID) <> CStr(SearchLookUpEditEngineers.EditValue) Then
+            r = Nothing
             Dim eng = UKForms.EngineersTA.GetDataByID(CStr(SearchLookUpEditEngineers.EditValue))
             If eng.Rows.Count > 0 Then
                 r = eng.Rows(0)
