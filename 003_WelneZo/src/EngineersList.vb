@@ -59,7 +59,7 @@ Public Class EngineersList
         If SelectedCompanyID IsNot Nothing Then
             ' The ID is only applied when the company exists. Setting EditValue raises
             ' EditValueChanged, which loads that company's engineers.
-            If CompanyTableAdapter.GetDataByID(SelectedCompanyID) IsNot Nothing Then
+            If CompanyTableAdapter.GetDataByID(SelectedCompanyID).Rows.Count > 0 Then
                 SearchLookUpEdit1.EditValue = SelectedCompanyID
             End If
         End If
@@ -135,10 +135,10 @@ Public Class EngineersList
             If GridView1.FocusedRowHandle >= 0 Then
                 If MessageBox.Show("Remove selected engineer?", "Message", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.OK Then
                     Dim er As DataSetUKForms.EngineersRow = DataSetUKForms.Engineers.Rows.Item(GridView1.GetDataSourceRowIndex(GridView1.FocusedRowHandle))
-                    ' The database delete runs first. If it throws, the row is not marked deleted
+                    ' The database delete runs first. If it throws, the row is not removed
                     ' and the error is shown.
                     Me.EngineersTableAdapter.DeleteByID(er.ID)
-                    er.Delete()
+                    DataSetUKForms.Engineers.RemoveEngineersRow(er)
                     GridControl1.RefreshDataSource()
                     GridView1.RefreshData()
                 End If
@@ -181,7 +181,13 @@ Public Class EngineersList
                 If f.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     'save to database:
                     f.BindingSource.EndEdit()   'save all bindings to the dataset
-                    EngineersTableAdapter.UpdateEngineer(er.CompanyID, er.FullName, er.Title, er.Qualification, er.Address1, er.Address2, er.Address3, er.City, er.PostCode, er.Email, er.Tel, er.Mobile, er.RegistrationNo, er.SignatureFile, er.IsDesigner, er.IsConstructor, er.IsTestEngineer, er.IsQualifiedSupervisors, er.DefaultInstrumentZs, er.DefaultInstrumentRCD, er.DefaultInstrumentMultiFunction, er.DefaultInstrumentInsulationResistance, er.DefaultInstrumentContinuity, er.DefaultInstrumentEarthingElectrode, er.ID) 'update the database now
+                    Try
+                        EngineersTableAdapter.UpdateEngineer(er.CompanyID, er.FullName, er.Title, er.Qualification, er.Address1, er.Address2, er.Address3, er.City, er.PostCode, er.Email, er.Tel, er.Mobile, er.RegistrationNo, er.SignatureFile, er.IsDesigner, er.IsConstructor, er.IsTestEngineer, er.IsQualifiedSupervisors, er.DefaultInstrumentZs, er.DefaultInstrumentRCD, er.DefaultInstrumentMultiFunction, er.DefaultInstrumentInsulationResistance, er.DefaultInstrumentContinuity, er.DefaultInstrumentEarthingElectrode, er.ID) 'update the database now
+                    Catch
+                        er.ItemArray = erCopy
+                        GridControl1.RefreshDataSource()
+                        Throw
+                    End Try
                     GridControl1.RefreshDataSource()
                 Else
                     'restore values
@@ -190,7 +196,7 @@ Public Class EngineersList
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
