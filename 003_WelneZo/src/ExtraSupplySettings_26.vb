@@ -154,6 +154,7 @@ Public Class ExtraSupplySettings_26
         ' Both Other texts are saved even while their boxes are disabled.
         c.P2_AC_Other_text = TextBoxAC_OTHER_TEXT.Text
         c.P2_DC_Other_text = TextBoxDC_OTHER_TEXT.Text
+        c.Description = TextEditSupplyDescription.Text
         c.P2_SupplyPolarity = ComboBoxSupplyPolarity.Text
         c.P2_Nature_of_Supply_Parameters_U = TextEditVoltage.Text
         c.P2_Nature_of_Supply_Parameters_Uo = TextEditUo.Text
@@ -278,7 +279,7 @@ Public Class ExtraSupplySettings_26
     ''' </summary>
     Private Sub ButtonExtraSupplies_Click(sender As Object, e As EventArgs) Handles ButtonExtraSupplies.Click
         If NumericUpDownnNumnberOfSupplies.Value > 1 Then
-            Dim eds As New EditExtraSupplies
+            Using eds As New EditExtraSupplies
             Dim settings As List(Of SupplySettings) = Nothing
             ' Only these two certificate types carry ExtraSupplies. For any other type, settings
             ' stays Nothing and no dialog opens.
@@ -320,9 +321,9 @@ Public Class ExtraSupplySettings_26
                     Else
                         sett = New SupplySettings
                         settings.Add(sett)
+                        Fill(sett)
                         sett.Description = "Supply #" & i + 2
                         sett.P2_Nature_of_Supply_Parameters_NoOfSupplies = 1
-                        Fill(sett)
                     End If
                     frm.LoadData(sett, cert_form)
                     frm.ButtonExtraSupplies.Visible = False
@@ -343,6 +344,7 @@ Public Class ExtraSupplySettings_26
                     End If
                 End If
             End If
+            End Using
         End If
     End Sub
 
