@@ -771,7 +771,7 @@ Partial Class FireAlarm6_Installation_Report
         XrLabel37.StylePriority.UseBorders = False
         XrLabel37.StylePriority.UseFont = False
         XrLabel37.StylePriority.UseTextAlignment = False
-        XrLabel37.Text = "Between conductors and Earth"
+        XrLabel37.Text = "Earth loop impedance"
         XrLabel37.TextAlignment = DevExpress.XtraPrinting.TextAlignment.MiddleLeft
         ' 
         ' XrLabel38
