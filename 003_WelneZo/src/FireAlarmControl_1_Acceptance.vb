@@ -16,6 +16,7 @@ Public Class FireAlarmControl_1_Acceptance
     Public Sub Close()
         _ukctrl = Nothing
         _cert = Nothing
+        _isInit = False
         ClientInfoGeneral1.Close()
         InstallationInfoGeneral1.Close()
         RelatedReferenceDocumentsGeneral1.Close()
@@ -35,6 +36,7 @@ Public Class FireAlarmControl_1_Acceptance
         _ukctrl = ukctrl
         _cert = CType(cert, FireAlarm1_Acceptance)
         LoadData(CType(cert, FireAlarm1_Acceptance), ukctrl)
+        _isInit = True
     End Sub
 
     ''' <summary>
