@@ -18,6 +18,7 @@ Public Class FireAlarmControl_2_Commissioning
     Public Sub Close()
         _ukctrl = Nothing
         _cert = Nothing
+        _isInit = False
         Me.ClientInfoGeneral1.Close()
         Me.InstallationInfoGeneral1.Close()
         Me.RelatedReferenceDocumentsGeneral1.Close()
@@ -38,6 +39,7 @@ Public Class FireAlarmControl_2_Commissioning
             _ukctrl = ukctrl
             _cert = cert
             LoadData(cert, ukctrl)
+            _isInit = True
         End If
 
     End Sub
