@@ -13,6 +13,7 @@ Public Class FireAlarmControl_3_Design_Page2
 
         _ukctrl = Nothing
         _cert = Nothing
+        _isInit = False
         Me.DescriptionOfAreasProtected1.Close()
         Me.LimitationsOfFalseAlarms1.Close()
         Me.SoakTest1.Close()
@@ -36,6 +37,7 @@ Public Class FireAlarmControl_3_Design_Page2
             _cert = cert
 
             LoadData(cert, ukctrl)
+            _isInit = True
 
         End If
 
