@@ -65,9 +65,9 @@ Public Class FireAlarmControl_4_DeviceList
         setDateFormt(DateEdit_Inspector)
         ' The engineer list is filled before the saved values are applied.
         FillEngineers()
+        ComboBoxEdit_Inspector.Text = _cert.Contractor_Name
         ComboBoxEdit_Inspector.Tag = _cert.Contractor_SignatureFile
         TextEdit_InspectorPosition.Text = _cert.Contractor_Position
-        ComboBoxEdit_Inspector.Text = _cert.Contractor_Name
         CheckEdit_Signature.Checked = _cert.Contractor_SignatureUse
         DateEdit_Inspector.DateTime = _cert.Contractor_Date
 
@@ -154,6 +154,7 @@ Public Class FireAlarmControl_4_DeviceList
                 ' SelectedIndex.
                 engineers_Positions_Dic.Add(.Properties.Items.Count - 1, r.Title)
             Next
+            RemoveHandler .SelectedIndexChanged, AddressOf Me.EngineerSelected
             AddHandler .SelectedIndexChanged, AddressOf Me.EngineerSelected
         End With
     End Sub
