@@ -44,6 +44,7 @@ Public Class FireAlarmControl_5_Inspection_Page1
                 AddHandler menuItem.Click, AddressOf ItemToolStripMenu2Item_Click
                 ContextMenuStrip2.Items.Add(menuItem)
             Next
+            _isInit = True
         End If
     End Sub
 
