@@ -14,6 +14,7 @@ Public Class FireAlarmControl_6_Installation
     Public Sub Close()
         _ukctrl = Nothing
         _cert = Nothing
+        _isInit = False
 
         ClientInfoGeneral1.Close()
         InstallationInfoGeneral1.Close()
@@ -31,6 +32,7 @@ Public Class FireAlarmControl_6_Installation
             _ukctrl = ukctrl
             _cert = cert
             LoadData(cert, ukctrl)
+            _isInit = True
         End If
 
     End Sub
