@@ -10,6 +10,7 @@ Public Class FireAlarmControl_7_Modification
     ''' is reused.
     ''' </summary>
     Public Sub Close()
+        _isInit = False
         _ukctrl = Nothing
         _cert = Nothing
         Me.ClientInfoGeneral1.Close()
@@ -26,6 +27,7 @@ Public Class FireAlarmControl_7_Modification
             ' DirectCast throws InvalidCastException if cert is not a FireAlarm7_Modification.
             _cert = DirectCast(cert, ElectricalOMCommon.FireAlarm7_Modification)
             LoadData(DirectCast(cert, ElectricalOMCommon.FireAlarm7_Modification), ukctrl)
+            _isInit = True
         End If
     End Sub
 
@@ -34,9 +36,10 @@ Public Class FireAlarmControl_7_Modification
         _cert = c
         _ukctrl = ukctrl
 
-        ' Appended rather than assigned, so the designer text stays; each LoadData call adds this
-        ' line again.
-        Me.CerficateAcceptanceGeneral1.AcceptanceDetails += Environment.NewLine + "Variatons from the recommendations of 46.4 of BS 5839-1:2017:"
+        ' Appended rather than assigned, so the designer text stays; the line is added only once.
+        If InStr(Me.CerficateAcceptanceGeneral1.AcceptanceDetails, "Variatons from the recommendations of 46.4 of BS 5839-1:2017:") = 0 Then
+            Me.CerficateAcceptanceGeneral1.AcceptanceDetails += Environment.NewLine + "Variatons from the recommendations of 46.4 of BS 5839-1:2017:"
+        End If
 
         Me.ClientInfoGeneral1.Init(c)
         Me.InstallationInfoWithExtent1.Init(c)
