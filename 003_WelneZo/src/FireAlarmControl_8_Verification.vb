@@ -31,6 +31,7 @@ Public Class FireAlarmControl_8_Verification
 
             _cert = cert
             LoadData(cert, ukctrl)
+            _isInit = True
         End If
 
     End Sub
