@@ -57,9 +57,9 @@ Public Class FireAlarmControl_9_Extinguishers
 
         ' The Tag holds the signature file path for the chosen inspector. FillCertificate writes
         ' it back.
+        ComboBoxEdit_Inspector.Text = _cert.Contractor_Name
         ComboBoxEdit_Inspector.Tag = _cert.Contractor_SignatureFile
         TextEdit_InspectorPosition.Text = _cert.Contractor_Position
-        ComboBoxEdit_Inspector.Text = _cert.Contractor_Name
         CheckEdit_Signature.Checked = _cert.Contractor_SignatureUse
 
         DateEdit_Inspector.DateTime = _cert.Contractor_Date
@@ -113,7 +113,7 @@ Public Class FireAlarmControl_9_Extinguishers
     Public Sub FillEngineers()
         ' The list and items are rebuilt on each call, so positions never carry over from an
         ' earlier load.
-        engineers_Positions_Dic.Clear()
+        engineers_Positions_Dic = New Dictionary(Of Integer, String)
 
         EngineersData = UKForms.EngineersTA.GetData
 
