@@ -126,6 +126,8 @@ Public Class FireAlarm_5_Inspection_TabPage
                         Dim tab As New FireAlarm_5_Inspection_TabPage
                         p.Init(tab, cert, _parent._ukforms)
                         repfiles.Add(tab.print(True))
+                        tab.Dispose()
+                        p.Dispose()
                     End If
                 Next
             End If
