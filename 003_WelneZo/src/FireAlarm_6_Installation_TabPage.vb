@@ -108,6 +108,7 @@ Public Class FireAlarm_6_Installation_TabPage
         ' Every print writes a new GUID-named file, so earlier exports are never overwritten.
         Dim customerReportPath As String = Directories.Dir.Reporting.ToString & getGUID(False) & ".pdf"
         rpt.ExportToPdf(customerReportPath)
+        rpt.Dispose()
         Dim Pdfviewer As New ReportViewerPdf
         Pdfviewer._allowprint = _main.Reportview1.allowprint
 
