@@ -27,6 +27,14 @@ Public Class FireAlarm_Inspection_Observations
     Dim checkedEditor As BaseEdit
     Public IsCertificateObservations As Boolean
     Friend FireAlarmObservationsControl As FireAlarmControl_5_Inspection_Page2_Observations
+    Private boldCodeFont As Font
+
+    Private Sub FireAlarm_Inspection_Observations_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If boldCodeFont IsNot Nothing Then
+            boldCodeFont.Dispose()
+            boldCodeFont = Nothing
+        End If
+    End Sub
 
     Private Sub gridView1_ShownEditor(sender As Object, e As EventArgs) Handles GridView1.ShownEditor
         If Not UKForms.DisableSpellCheck Then
@@ -70,7 +78,11 @@ Public Class FireAlarm_Inspection_Observations
 
                 If Done Then
                     e.Appearance.ForeColor = Color.White
-                    e.Appearance.Font = New Font(e.Appearance.Font.Name, e.Appearance.Font.Size, FontStyle.Bold)
+                    If boldCodeFont Is Nothing OrElse boldCodeFont.Name <> e.Appearance.Font.Name OrElse boldCodeFont.Size <> e.Appearance.Font.Size Then
+                        If boldCodeFont IsNot Nothing Then boldCodeFont.Dispose()
+                        boldCodeFont = New Font(e.Appearance.Font.Name, e.Appearance.Font.Size, FontStyle.Bold)
+                    End If
+                    e.Appearance.Font = boldCodeFont
                 End If
             End If
         End If
@@ -413,7 +425,7 @@ Public Class FireAlarm_Inspection_Observations
             Catch ex As Exception
             End Try
 
-            reload()
+            If Me.Reference Is Nothing AndAlso _InspectionItem IsNot Nothing Then reload(_InspectionItem) Else reload()
             RefreshCounts()
         End If
     End Sub
@@ -488,6 +500,7 @@ Public Class FireAlarm_Inspection_Observations
             ' Modal. The certificate is flagged for saving after the dialog closes, whether or not
             ' attachments changed, and only when hosted on the fire alarm tab page.
             f.ShowDialog(Me)
+            f.Dispose()
 
             If TypeOf _CertificateForm Is FireAlarm_5_Inspection_TabPage Then
                 CType(_CertificateForm, FireAlarm_5_Inspection_TabPage)._parent.SetNeedsSave(Nothing, Nothing)
