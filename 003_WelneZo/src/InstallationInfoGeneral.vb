@@ -53,7 +53,7 @@ Public Class InstallationInfoGeneral
     End Sub
 
     Private Sub SimpleButton1_Click(sender As Object, e As EventArgs) Handles SimpleButton1.Click
-        Dim activitiesLists As New AddressList
+        Using activitiesLists As New AddressList
         activitiesLists.ActSelection = True
         If activitiesLists.ShowDialog() = DialogResult.OK Then
             Dim selectedRow As DataSetUKForms.AddressesRow = activitiesLists.GetSelection
@@ -64,6 +64,7 @@ Public Class InstallationInfoGeneral
                 TextEditInstallationPostCode.Text = selectedRow.PostCode
             End If
         End If
+        End Using
     End Sub
 
 
