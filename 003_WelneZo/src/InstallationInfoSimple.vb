@@ -31,18 +31,19 @@ Public Class InstallationInfoSimple
     End Sub
 
     Private Sub SimpleButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleButton1.Click
-        Dim f As AddressList = New AddressList
-        f.ActSelection = True
-        ' 1 is DialogResult.OK; cancelling the picker changes nothing.
-        If f.ShowDialog() = 1 Then
-            Dim d = f.GetSelection
-            If d IsNot Nothing Then
-                ' The address link is stored at once, but the text fields reach the certificate
-                ' only on Save.
-                _cert.AssociatedAddressID = d.ID
-                TextEditInstallationAddress.Text = d.Installation & vbCrLf & UKForms.GetAddress(d)
-                TextEditInstallationPostCode.Text = d.PostCode
+        Using f As AddressList = New AddressList
+            f.ActSelection = True
+            ' 1 is DialogResult.OK; cancelling the picker changes nothing.
+            If f.ShowDialog() = 1 Then
+                Dim d = f.GetSelection
+                If d IsNot Nothing Then
+                    ' The address link is stored at once, but the text fields reach the certificate
+                    ' only on Save.
+                    _cert.AssociatedAddressID = d.ID
+                    TextEditInstallationAddress.Text = d.Installation & vbCrLf & UKForms.GetAddress(d)
+                    TextEditInstallationPostCode.Text = d.PostCode
+                End If
             End If
-        End If
+        End Using
     End Sub
 End Class
