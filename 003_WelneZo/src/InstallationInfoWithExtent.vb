@@ -46,5 +46,6 @@ Public Class InstallationInfoWithExtent
                 TextEditInstallationPostCode.Text = d.PostCode
             End If
         End If
+        f.Dispose()
     End Sub
 End Class
