@@ -73,7 +73,7 @@ Public Class LimitationsForm
     End Sub
 
     Private Sub ToolStripButton1_Click_1(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
-        Dim dialog As New LimitationsTemplates
+        Using dialog As New LimitationsTemplates
         If dialog.ShowDialog(Me) = DialogResult.OK Then
             Dim obj As Limitation
             For Each Item As Integer In dialog.GridView1.GetSelectedRows
@@ -85,6 +85,7 @@ Public Class LimitationsForm
             Next
             LimitationsGrid1.reload()
         End If
+        End Using
     End Sub
 
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButtonLoadFromMobileEOM.Click
