@@ -226,11 +226,11 @@ Public Class LimitationsGrid
     Public Sub Clear()
 
         If _dbrow IsNot Nothing Then
-            _dbrow.Observations.Clear()
+            _dbrow.Limitations.Clear()
         ElseIf _dbtest IsNot Nothing Then
-            _dbtest.Observations.Clear()
+            _dbtest.Limitations.Clear()
         ElseIf _certficate IsNot Nothing Then
-            _certficate.Observations.Clear()
+            _certficate.Limitations.Clear()
         End If
         reload()
 
