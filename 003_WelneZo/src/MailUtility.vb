@@ -51,19 +51,18 @@ Module MailUtility
         }
         multiPart.Add(bodyBuilder)
         For Each attachment As Attachment In mailMessage.Attachments
-            Using memoryStream As New MemoryStream()
-                attachment.ContentStream.CopyTo(memoryStream)
-                ' CopyTo leaves the stream at its end. Rewinding lets MimeContent read the whole
-                ' attachment.
-                memoryStream.Position = 0
-                Dim attachmentPart As New MimePart(attachment.ContentType.MediaType, attachment.ContentType.MediaType) With {
-                    .Content = New MimeContent(memoryStream, ContentEncoding.Default),
-                    .ContentDisposition = New ContentDisposition("attachment"),
-                    .ContentTransferEncoding = ContentEncoding.Base64,
-                    .FileName = attachment.Name
-                }
-                multiPart.Add(attachmentPart)
-            End Using
+            Dim memoryStream As New MemoryStream()
+            attachment.ContentStream.CopyTo(memoryStream)
+            ' CopyTo leaves the stream at its end. Rewinding lets MimeContent read the whole
+            ' attachment.
+            memoryStream.Position = 0
+            Dim attachmentPart As New MimePart(attachment.ContentType.MediaType.Split("/"c)(0), attachment.ContentType.MediaType.Split("/"c)(1)) With {
+                .Content = New MimeContent(memoryStream, ContentEncoding.Default),
+                .ContentDisposition = New ContentDisposition("attachment"),
+                .ContentTransferEncoding = ContentEncoding.Base64,
+                .FileName = attachment.Name
+            }
+            multiPart.Add(attachmentPart)
         Next
         mimeMessage.Body = multiPart
         Return mimeMessage
