@@ -40,7 +40,7 @@ Partial Public Class MinorWorks_Page1
     Private Sub TextEditSupplyBSEN_SelectedIndexChanged(sender As Object, e As EventArgs) Handles PD_BSEN.SelectedIndexChanged
         ' Setting the combo's Text below can raise SelectedIndexChanged again. This flag makes
         ' that nested call return at once. Both BS EN handlers share the flag.
-        If _underBsEnSet Then Exit Sub
+        If _underBsEnSet OrElse PD_BSEN.SelectedIndex < 0 Then Exit Sub
         _underBsEnSet = True
         ' The index into Data.bsen_type and Data.bsens_value assumes those lists stay in the same
         ' order as Data.bsens, which init added to PD_BSEN.
@@ -52,7 +52,7 @@ Partial Public Class MinorWorks_Page1
     End Sub
 
     Private Sub TextEditSupplyRCDBSEN_SelectedIndexChanged(sender As Object, e As EventArgs) Handles RCD_BSEN.SelectedIndexChanged
-        If _underBsEnSet Then Exit Sub
+        If _underBsEnSet OrElse RCD_BSEN.SelectedIndex < 0 Then Exit Sub
         _underBsEnSet = True
         ' Data.bsen_RCD_type, bsen_RCD_IDn and bsens_RCD_value must line up index for index with
         ' Data.bsens_RCD, which fills RCD_BSEN.
