@@ -949,8 +949,8 @@ Partial Class MinorWorks_Page1
         DateCompleted.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         DateCompleted.Properties.DisplayFormat.FormatString = ""
         DateCompleted.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        DateCompleted.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        DateCompleted.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        DateCompleted.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        DateCompleted.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         DateCompleted.Properties.Mask.UseMaskAsDisplayFormat = True
         DateCompleted.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
         DateCompleted.Size = New Size(143, 20)
@@ -1689,8 +1689,8 @@ Partial Class MinorWorks_Page1
         TestedDate.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         TestedDate.Properties.DisplayFormat.FormatString = ""
         TestedDate.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        TestedDate.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        TestedDate.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         TestedDate.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
         TestedDate.Size = New Size(137, 22)
         TestedDate.TabIndex = 71
