@@ -141,7 +141,7 @@ Partial Public Class MinorWorks_Page_22
         ' The table path needs a rating that parses as a number and a non-empty BS EN. Either one
         ' failing shows the warning and leaves the box unchanged.
         If Double.TryParse(PD_Rating.Text, d2) AndAlso PD_BSEN.Text.Length > 0 Then
-            Dim b As New MWMaxZsMaxTime
+            Using b As New MWMaxZsMaxTime
             If b.ShowDialog(Me) = DialogResult.OK Then
 
                 Dim Fac_80 As Double = 1
@@ -170,6 +170,7 @@ Partial Public Class MinorWorks_Page_22
                 ' Cancelling the dialog leaves the current max Zs text untouched.
                 Exit Sub
             End If
+            End Using
         Else
             MessageBox.Show("Please define the protective device details and rating!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
