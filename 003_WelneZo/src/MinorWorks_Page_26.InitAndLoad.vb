@@ -43,6 +43,7 @@ Partial Public Class MinorWorks_Page_26
         ' Writing PD_BSEN.Text below can raise this event again, and this flag stops that. The RCD
         ' handler shares the same flag, so neither handler runs while the other is writing.
         If _underBsEnSet Then Return
+        If Me.PD_BSEN.SelectedIndex < 0 Then Return
         _underBsEnSet = True
         ' The bsen_type and bsens_value tables are read by the selected index, so their order must
         ' match the bsens items added in init.
@@ -54,6 +55,7 @@ Partial Public Class MinorWorks_Page_26
 
     Private Sub TextEditSupplyRCDBSEN_SelectedIndexChanged(sender As Object, e As EventArgs) Handles RCD_BSEN.SelectedIndexChanged
         If _underBsEnSet Then Return
+        If Me.RCD_BSEN.SelectedIndex < 0 Then Return
         _underBsEnSet = True
         ' The type, IDn and value tables are read by the selected index and must stay in the same
         ' order as bsens_RCD.
