@@ -190,8 +190,8 @@ Partial Class MinorWorks_Page_26
         TestedDate.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         TestedDate.Properties.DisplayFormat.FormatString = ""
         TestedDate.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        TestedDate.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        TestedDate.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         TestedDate.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
         TestedDate.Size = New Size(137, 22)
         TestedDate.TabIndex = 71
