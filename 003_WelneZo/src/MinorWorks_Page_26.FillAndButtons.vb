@@ -214,10 +214,10 @@ Partial Public Class MinorWorks_Page_26
                 Inspector_Name.Tag = getRelativeFilePath(s.SignatureFile)
                 Inspector_Position.Text = s.Title
                 Try
-                    ' The sign-use box is only ever set to True here, never cleared. A missing
-                    ' file, or a failing check, leaves it as it was, possibly still ticked from an
+                    ' The sign-use box follows whether the signature file exists. A failing
+                    ' check leaves it as it was, possibly still ticked from an
                     ' earlier engineer.
-                    If (File.Exists(getRelativeFilePath(s.SignatureFile))) Then Inspector_Sign_Use.Checked = True
+                    Inspector_Sign_Use.Checked = File.Exists(getRelativeFilePath(s.SignatureFile))
                 Catch ex As Exception
 
                 End Try
@@ -251,9 +251,9 @@ Partial Public Class MinorWorks_Page_26
                 Confirmed_Name.Tag = getRelativeFilePath(s.SignatureFile)
                 Confirmed_Position.Text = s.Title
                 Try
-                    ' As with the inspector, this only ever sets the box to True, and a failing
+                    ' As with the inspector, the box follows whether the file exists, and a failing
                     ' check leaves it unchanged.
-                    If (File.Exists(getRelativeFilePath(s.SignatureFile))) Then Confirmed_Sign_Use.Checked = True
+                    Confirmed_Sign_Use.Checked = File.Exists(getRelativeFilePath(s.SignatureFile))
                 Catch ex As Exception
 
                 End Try
