@@ -175,7 +175,7 @@ Public Class ObservationTemplates
         If TextBoxExSearch.Text.Length > 0 OrElse ComboBoxFilterCode.SelectedIndex > 0 Then
             Dim res As New List(Of DBObservation)
             For Each o As DBObservation In Observations
-                If (TextBoxExSearch.Text.Length = 0 OrElse (TextBoxExSearch.Text.Length > 0 AndAlso o.Observation.ToLower.Contains(TextBoxExSearch.Text.ToLower))) Then
+                If (TextBoxExSearch.Text.Length = 0 OrElse (TextBoxExSearch.Text.Length > 0 AndAlso o.Observation IsNot Nothing AndAlso o.Observation.ToLower.Contains(TextBoxExSearch.Text.ToLower))) Then
                     ' The code must equal the combo item's text exactly, for example "C2".
                     If (ComboBoxFilterCode.SelectedIndex = 0 OrElse (ComboBoxFilterCode.SelectedIndex > 0 AndAlso o.ClassificationCode = ComboBoxFilterCode.SelectedItem.ToString)) Then
                         res.Add(o)
@@ -224,6 +224,9 @@ Public Class ObservationTemplates
                 ' Removing by the row's object, not by its handle, keeps this correct while the
                 ' grid shows a filtered subset.
                 If ob IsNot Nothing Then Observations.Remove(ob)
+                For i As Integer = 0 To Observations.Count - 1
+                    Observations(i).ItemNo = i + 1
+                Next
                 GridControl1.RefreshDataSource()
                 GridControl1.DataSource = New System.ComponentModel.BindingList(Of DBObservation)(Observations.ToArray())
             End If
@@ -302,6 +305,7 @@ Public Class ObservationTemplates
                         End If
 
                     End If
+                    f.Dispose()
 
                 End If
             End If
@@ -381,9 +385,9 @@ Public Class ObservationTemplates
 
     Private Sub ToolStripButtonMoveUp_Click(sender As Object, e As EventArgs) Handles ToolStripButtonMoveUp.Click
         GridView1.CloseEditor()
-        ' This index is a position in the bound list but is used as a position in Observations;
-        ' the two agree only while no search text or code filter is applied.
-        Dim index = GridView1.GetDataSourceRowIndex(GridView1.FocusedRowHandle)
+        ' The index is looked up in Observations from the focused row's object, so it is correct
+        ' while a search text or code filter is applied.
+        Dim index = Observations.IndexOf(TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), DBObservation))
         If index > 0 Then
             Dim ob = Observations(index)
             Observations.Remove(ob)
@@ -400,7 +404,7 @@ Public Class ObservationTemplates
 
     Private Sub ToolStripButtonDown_Click(sender As Object, e As EventArgs) Handles ToolStripButtonDown.Click
         GridView1.CloseEditor()
-        Dim index = GridView1.GetDataSourceRowIndex(GridView1.FocusedRowHandle)
+        Dim index = Observations.IndexOf(TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), DBObservation))
         ' The last row cannot move down; index Count - 1 fails this test.
         If index < Observations.Count - 1 Then
             Dim ob = Observations(index)
