@@ -62,7 +62,7 @@ Public Class Observations
 
                 If completed Then
                     e.Appearance.ForeColor = Color.White
-                    e.Appearance.Font = New System.Drawing.Font(e.Appearance.Font.Name, e.Appearance.Font.Size, FontStyle.Bold)
+                    e.Appearance.FontStyleDelta = FontStyle.Bold
                 End If
             End If
 
@@ -930,10 +930,10 @@ Public Class Observations
         row2.C3 = Me.C3_txt
         row2.FI = Me.FI_txt
         dataset.Results.AddResultsRow(row2)
-        ' This needs certificate mode, since _certficate is read directly. Category eicr_26
-        ' selects ObservationsReport_26, and every other category, eicr_26_1 included, uses
+        ' This needs certificate mode, since _certficate is read directly. Categories eicr_26
+        ' and eicr_26_1 select ObservationsReport_26, and every other category uses
         ' ObservationsReport.
-        If Me._certficate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.eicr_26 OrElse Me._certficate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.eicr_26 Then
+        If Me._certficate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.eicr_26 OrElse Me._certficate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.eicr_26_1 Then
             Dim rep_26 As New ObservationsReport_26()
             If ElectricalOMCommon.GlobalData.ColorCodesUKForms Then
                 rep_26.Parameters("C1Color").Value = ElectricalOMCommon.DBObservation.getCodeColor("C1").ToArgb
@@ -1148,6 +1148,7 @@ Public Class Observations
                                             ElseIf TypeOf obs._Ref Is ElectricalOMCommon.DBTest Then
                                                 DirectCast(obs._Ref, ElectricalOMCommon.DBTest).Observations.Remove(obs)
                                             ElseIf TypeOf obs._Ref Is ElectricalOMCommon.InspectedItem Then
+                                                DirectCast(obs._Ref, ElectricalOMCommon.InspectedItem).Observation = Nothing
                                                 DirectCast(obs._Ref, ElectricalOMCommon.InspectedItem).Observations.Remove(obs)
                                             ElseIf TypeOf obs._Ref Is ElectricalOMCommon.CertificateBase Then
                                                 DirectCast(obs._Ref, ElectricalOMCommon.CertificateBase).Observations.Remove(obs)
