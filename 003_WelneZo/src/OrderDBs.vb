@@ -96,6 +96,7 @@ Public Class OrderDBs
 
     Private Sub TextBoxEx1_TextChanged(sender As Object, e As EventArgs) Handles TextBoxEx1.TextChanged
         found = Nothing
+        nextIndex = 0
         ButtonFind.Text = "  Find"
     End Sub
     Private Sub TextBoxEx1_KeyDown(sender As Object, e As KeyEventArgs) Handles TextBoxEx1.KeyDown
@@ -117,7 +118,8 @@ Public Class OrderDBs
             Dim dbList As List(Of db) = _main.MultiThreadDbs
             If frmSort.RadioButton1.Checked Then
                 'auto created ones in the order of the database list
-                DBs.Sort(Function(a, b)
+                Dim autoTests As List(Of DBTest) = DBs.FindAll(Function(t) t.auto_created)
+                autoTests.Sort(Function(a, b)
                              ' Only pairs that are both auto-created are ordered, by their
                              ' position in MultiThreadDbs; IndexOf gives -1 for a db not in that
                              ' list.
@@ -136,6 +138,13 @@ Public Class OrderDBs
                              End If
                              Return 0
                          End Function)
+                Dim k As Integer = 0
+                For i As Integer = 0 To DBs.Count - 1
+                    If DBs(i).auto_created Then
+                        DBs(i) = autoTests(k)
+                        k += 1
+                    End If
+                Next
 
             ElseIf frmSort.RadioButton2.Checked Then
                 DBs.Sort(Function(a, b)
