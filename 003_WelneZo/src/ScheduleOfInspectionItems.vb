@@ -32,6 +32,7 @@ Public Class ScheduleOfInspectionItems
     Public Sub init(ByVal items As List(Of InspectedItem), ByVal reference As Object, ByVal _cert_from As CertificateForm)
         _items = items
         _reference = reference
+        cert_from = _cert_from
         ' The designer names differ from the InspectedItem properties, so the bound field names
         ' are set here. Exclude is already bound by the designer.
         ItemNoColumn.FieldName = "No"
@@ -275,6 +276,10 @@ Public Class ScheduleOfInspectionItems
                 CType(_reference, ElectricalInstallationConditionReport).InspectionExcludeAll = CheckBoxExclude.Checked
             ElseIf TypeOf _reference Is DBTest Then
                 CType(_reference, DBTest).InspectionExcludeAll = CheckBoxExclude.Checked
+            ElseIf TypeOf _reference Is BS7909_G1 Then
+                CType(_reference, BS7909_G1).InspectionExcludeAll = CheckBoxExclude.Checked
+            ElseIf TypeOf _reference Is Solar_PV_System_Verification_Certificate Then
+                CType(_reference, Solar_PV_System_Verification_Certificate).InspectionExcludeAll = CheckBoxExclude.Checked
             End If
         End If
     End Sub
