@@ -175,26 +175,24 @@ Public Class ScheduleOfInspectionItemsCondition
                                 ' discarded, so any text already entered in them is lost.
                                 i.Observation = Nothing
                                 i.Limitation = Nothing
-                                ' Upper-case X is in this list, so it is recorded with
-                                ' classification code X. The Note branch below is reached only by
-                                ' a lower-case x.
+                                ' An X outcome, in either case, is recorded as a Note by
+                                ' the branch below.
                                 If i.Outcome = "C1" Or
                                     i.Outcome = "C2" Or
                                     i.Outcome = "C3" Or
-                                    i.Outcome = "FI" Or
-                                    i.Outcome = "X" Then
+                                    i.Outcome = "FI" Then
                                     i.Observation = New DBObservation
                                     i.Observation._Ref = i
                                     i.Observation.Observation = ""
                                     i.Observation.ClassificationCode = i.Outcome
                                     obs += 1
-                                ElseIf i.Outcome.ToUpper = "X" Then
+                                ElseIf i.Outcome IsNot Nothing AndAlso i.Outcome.ToUpper = "X" Then
                                     i.Observation = New DBObservation
                                     i.Observation._Ref = i
                                     i.Observation.Observation = i.Comment
                                     i.Observation.ClassificationCode = "Note"
                                     obs += 1
-                                ElseIf i.Outcome.ToLower = "lim" Then
+                                ElseIf i.Outcome IsNot Nothing AndAlso i.Outcome.ToLower = "lim" Then
                                     i.Limitation = New Limitation
                                     i.Limitation._Ref = i
                                     i.Limitation.asr = ""
@@ -235,13 +233,13 @@ Public Class ScheduleOfInspectionItemsCondition
                         it.Observation._Ref = it
                         it.Observation.Observation = ""
                         it.Observation.ClassificationCode = it.Outcome
-                    ElseIf it.Outcome.ToUpper = "X" Then
+                    ElseIf it.Outcome IsNot Nothing AndAlso it.Outcome.ToUpper = "X" Then
                         it.Observation = New DBObservation
                         it.Observation._Ref = it
                         it.Observation.Observation = it.Comment
                         it.Observation.ClassificationCode = "Note"
 
-                    ElseIf it.Outcome.ToLower = "lim" Then
+                    ElseIf it.Outcome IsNot Nothing AndAlso it.Outcome.ToLower = "lim" Then
                         ' If the dialog is cancelled, the outcome stays LIM with no limitation
                         ' attached.
                         Dim autolim As New AutoLim
@@ -318,7 +316,7 @@ Public Class ScheduleOfInspectionItemsCondition
                             e.Appearance.BackColor = ElectricalOMCommon.DBObservation.getCodeColor(it.FinalOutcome)
                             If important Then
                                 e.Appearance.ForeColor = Color.White
-                                e.Appearance.Font = New Font(e.Appearance.Font.Name, e.Appearance.Font.Size, FontStyle.Bold)
+                                e.Appearance.FontStyleDelta = FontStyle.Bold
                             End If
                         End If
                     End If
@@ -673,7 +671,7 @@ Public Class ScheduleOfInspectionItemsCondition
             ' With Yes each one is passed to the reference; with No it is removed from its owner's
             ' list, and a failed removal is ignored.
             Dim result = MessageBox.Show("Keep observations from circuits?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-            For Each it In oldItems
+            For Each it In If(oldItems, New List(Of InspectedItem))
                 If it.Observations IsNot Nothing AndAlso it.Observations.Count > 0 Then
                     For Each obs As DBObservation In it.Observations
                         obs.InspectionRef = Nothing
@@ -691,7 +689,7 @@ Public Class ScheduleOfInspectionItemsCondition
                 End If
             Next
 
-            For Each it As InspectedItem In GridControl1.DataSource
+            For Each it As InspectedItem In If(newItems, New List(Of InspectedItem))
 
                 If Not it.IsCategoryItem Then
 
@@ -926,6 +924,7 @@ Public Class ScheduleOfInspectionItemsCondition
                 ' Category rows are left as they are.
                 If Not it.IsCategoryItem Then
                     it.Observation = Nothing
+                    it.Limitation = Nothing
                     it.Outcome = Nothing
                     it.Comment = Nothing
                 End If
@@ -942,7 +941,7 @@ Public Class ScheduleOfInspectionItemsCondition
         ' Opens only when the focused row has circuit observations. The grid is refreshed
         ' afterwards so changes made in the dialog are shown.
         If e.Column Is ObservationsFromCircuits Then
-            Dim observations As New DBObservations
+            Using observations As New DBObservations
             observations.ToolStripButtonPrint.Visible = False
             observations.ToolStrip1.Visible = False
             observations.Observations1.GridControl1.ContextMenuStrip = Nothing
@@ -957,6 +956,7 @@ Public Class ScheduleOfInspectionItemsCondition
                 GridControl1.RefreshDataSource()
                 GridControl1.Refresh()
             End If
+            End Using
         End If
     End Sub
     Dim IsLocked As Boolean = False
