@@ -36,7 +36,7 @@ Public Class SolarPVInstallationGeneral
     End Sub
 
     Private Sub SimpleButton1_Click(sender As Object, e As EventArgs) Handles SimpleButton1.Click
-        Dim give As New AddressList
+        Using give As New AddressList
         give.ActSelection = True
         ' Cancel, or OK with no row chosen, leaves the fields and the linked ID unchanged.
         If give.ShowDialog() = DialogResult.OK Then
@@ -51,5 +51,6 @@ Public Class SolarPVInstallationGeneral
                 TextEditInstallationPostCode.Text = row.PostCode
             End If
         End If
+        End Using
     End Sub
 End Class
