@@ -182,6 +182,7 @@ Public Class SolarPV_Design_Construction__Inspection
                 End Try
             End If
         End If
+        f.Dispose()
     End Sub
 
     ''' <summary>
@@ -206,6 +207,7 @@ Public Class SolarPV_Design_Construction__Inspection
                 End Try
             End If
         End If
+        f.Dispose()
     End Sub
 
 
