@@ -75,6 +75,11 @@ Public Class SolarPV_Engineer_And_Test_Instruments
 
     Private Sub LoadSavedSignature()
         Try
+            If pbSignature.Image IsNot Nothing Then
+                pbSignature.Image.Dispose()
+                pbSignature.Image = Nothing
+            End If
+
             If cbUse.Checked AndAlso Not String.IsNullOrWhiteSpace(_cert.Signature_ETS_File) Then
                 If File.Exists(_cert.Signature_ETS_File) Then
                     If pbSignature.Image IsNot Nothing Then
