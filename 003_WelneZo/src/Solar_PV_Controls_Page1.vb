@@ -13,10 +13,12 @@ Public Class Solar_PV_Controls_Page1
 
         _ukctrl = Nothing
         _cert = Nothing
+        _isInit = False
         ClientInfoGeneral1.Close()
         SolarpvInstallationGeneral1.Close()
         SolarpV_Control_RelatedReferenceDocuments1.Close()
         SolarpV_Design_Construction__Inspection1.Close()
+        Solar_pV_Comments1.Close()
         SolarpV_Engineer_And_Test_Instruments1.Close()
 
     End Sub
@@ -26,6 +28,7 @@ Public Class Solar_PV_Controls_Page1
             _ukctrl = ukctrl
             _cert = cert
             LoadData(cert, ukctrl)
+            _isInit = True
         End If
     End Sub
 
