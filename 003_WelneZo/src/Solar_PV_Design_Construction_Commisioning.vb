@@ -65,7 +65,9 @@ Public Class Solar_PV_Design_Construction_Commisioning
 
                     ' Load and display the selected image
                     Using fs As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        picSignatureInspection.Image = Image.FromStream(fs)
+                        Using img As Image = Image.FromStream(fs)
+                            picSignatureInspection.Image = New Bitmap(img)
+                        End Using
                     End Using
 
                     ' Store the file path in the certificate object
@@ -96,7 +98,9 @@ Public Class Solar_PV_Design_Construction_Commisioning
 
                     ' Load the image from file path into the PictureBox
                     Using fs As New FileStream(_cert.Signature_Commissioning_File, FileMode.Open, FileAccess.Read)
-                        picSignatureInspection.Image = Image.FromStream(fs)
+                        Using img As Image = Image.FromStream(fs)
+                            picSignatureInspection.Image = New Bitmap(img)
+                        End Using
                     End Using
                 Else
                     MessageBox.Show("Saved signature image file was not found.")
