@@ -105,6 +105,7 @@ Public Class Solar_PV_TabPage
         ' A new GUID file name keeps each export from overwriting an earlier one.
         Dim f = Directories.Dir.Reporting.ToString & getGUID(False) & ".pdf"
         report.ExportToPdf(f)
+        report.Dispose()
 
         Dim rpt As New ReportViewerPdf
 
