@@ -350,7 +350,7 @@ Partial Class Solar_PV_Verification_Report
         Me.XrLabel157.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel157.CanGrow = False
         Me.XrLabel157.Dpi = 254.0!
-        Me.XrLabel157.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[Telephone_Detail]")})
+        Me.XrLabel157.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[Telephone_Installation]")})
         Me.XrLabel157.Font = New DevExpress.Drawing.DXFont("Arial", 8.25!)
         Me.XrLabel157.LocationFloat = New DevExpress.Utils.PointFloat(558.3537!, 372.3807!)
         Me.XrLabel157.Multiline = True
@@ -369,7 +369,7 @@ Partial Class Solar_PV_Verification_Report
         Me.XrLabel158.Borders = DevExpress.XtraPrinting.BorderSide.None
         Me.XrLabel158.CanGrow = False
         Me.XrLabel158.Dpi = 254.0!
-        Me.XrLabel158.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[Postcode_Detail]")})
+        Me.XrLabel158.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[Postcode_Installation]")})
         Me.XrLabel158.Font = New DevExpress.Drawing.DXFont("Arial", 8.25!)
         Me.XrLabel158.LocationFloat = New DevExpress.Utils.PointFloat(14.02087!, 372.3804!)
         Me.XrLabel158.Multiline = True
