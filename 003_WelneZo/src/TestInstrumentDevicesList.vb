@@ -215,13 +215,25 @@ Public Class TestInstrumentDevicesList
         GridView1.RefreshData()
     End Sub
 
+    Private boldExpiryFont As Font
+
+    Private Sub TestInstrumentDevicesList_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If boldExpiryFont IsNot Nothing Then
+            boldExpiryFont.Dispose()
+            boldExpiryFont = Nothing
+        End If
+    End Sub
+
     Private Sub GridView1_RowCellStyle(sender As Object, e As DevExpress.XtraGrid.Views.Grid.RowCellStyleEventArgs) Handles GridView1.RowCellStyle
         If e.Column Is colCalibrationExpirationDate AndAlso e.CellValue IsNot Nothing Then
             Try
-                ' The expiry text is read back as day/month/year. Text in another form, such as
+                ' The expiry text is read back in the current culture's short date form. Text in another form, such as
                 ' "none", throws, and the cell keeps its default look.
-                Dim calDate = Date.ParseExact(e.CellValue, "dd/MM/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo)
-                e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+                Dim calDate = Date.ParseExact(e.CellValue, System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern, System.Globalization.CultureInfo.CurrentCulture)
+                If boldExpiryFont Is Nothing Then
+                    boldExpiryFont = New Font(e.Appearance.Font, FontStyle.Bold)
+                End If
+                e.Appearance.Font = boldExpiryFont
                 ' An expiry date equal to today already counts as expired.
                 If calDate <= Today Then
                     e.Appearance.ForeColor = Color.White
