@@ -185,7 +185,7 @@ Public Class ValidationEntry
             ' This is checked after the tabs are selected, since a control on a hidden tab page
             ' reports Visible as False.
             Return c1.Visible AndAlso c1.Enabled
-        ElseIf Me.DB_TestResults IsNot Nothing Then
+        ElseIf Me.DB_TestResults IsNot Nothing OrElse Me.ScheduleEIC IsNot Nothing OrElse Me.ScheduleEICR IsNot Nothing Then
             Return True
         Else
             Return False
