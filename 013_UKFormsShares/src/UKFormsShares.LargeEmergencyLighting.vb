@@ -111,7 +111,7 @@ Partial Public Class UKFormsShares
         item1 = New InsepctionItemBase
         _InspectionItems.Add(item1)
         item1.Category = catgegory_A
-        item1.No = "11"
+        item1.No = "11 "
         item1.Description = "Test records in the log book complete and satisfactory"
 
         item1 = New InsepctionItemBase
@@ -572,7 +572,7 @@ Partial Public Class UKFormsShares
         item1 = New InsepctionItemBase
         _InspectionItems.Add(item1)
         item1.Category = category_A
-        item1.No = "12"
+        item1.No = "12   "
         item1.Description = "Luminaires clean and undamaged with lamps in good condition"
 
         item1 = New InsepctionItemBase
