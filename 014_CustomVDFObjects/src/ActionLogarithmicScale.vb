@@ -44,8 +44,8 @@ Public Class ActionLogarithmicScale
 
     End Sub
     ''' <summary>
-    ''' Returns False with nothing added when the point pick is cancelled, and True once the figure
-    ''' is added to the layout.
+    ''' Returns False with nothing added when the point pick or the sizing is cancelled, and True
+    ''' once the figure is added to the layout.
     ''' </summary>
     Public Shared Function CmdLogarithmicScale(doc As vdDocument, minX As Double, minY As Double, maxX As Double, maxY As Double, IsTimeCurrent As Boolean) As Boolean
 
@@ -64,6 +64,7 @@ Public Class ActionLogarithmicScale
 
         Dim A As New ActionLogarithmicScale(pt, minX, minY, maxX, maxY, doc.ActiveLayOut, IsTimeCurrent)
         doc.ActionAdd(A)                         ' add the action to the collection of document
+        If A.WaitToFinish() <> StatusCode.Success Then Return False
 
 
         ' The figure is moved from user to world coordinates before it is added to the layout.
