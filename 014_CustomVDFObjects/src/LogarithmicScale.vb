@@ -269,7 +269,7 @@ Public Class LogarithmicScale
     Public Function GetGpointFromCurvePoint(x As Double, y As Double, Optional Locale As Boolean = False) As gPoint
         Dim res As gPoint
         If Me.NonLogScale Then
-            res = New gPoint((Me.width / Me.xFactor) * (x / Me.minX), (Me.height / Me.yFactor) * (y / Me.minY))
+            res = New gPoint((Me.width / Me.xFactor) * (x - Me.minX), (Me.height / Me.yFactor) * (y - Me.minY))
         Else
             ' Log mode places a value by its decade offset from the minimum. With width 100,
             ' minX 1 and maxX 100, x = 10 lands at 100 / 2 * 1 = 50.
@@ -287,14 +287,14 @@ Public Class LogarithmicScale
         ' The input is always taken as world coordinates; there is no local option here.
         gp = Me.ECSMatrix.GetInvertion.Transform(gp)
         If Me.NonLogScale Then
-            Dim newX As Double = Me.minX * gp.x * Me.xFactor / Math.Abs(Me.width)
-            Dim newY As Double = Me.minY * gp.y * Me.yFactor / Math.Abs(Me.height)
+            Dim newX As Double = Me.minX + gp.x * Me.xFactor / Me.width
+            Dim newY As Double = Me.minY + gp.y * Me.yFactor / Me.height
             Return New gPoint(newX, newY)
         Else
             ' Inverse of the log mapping: gp.x 50 with width 100 and xFactor 2 gives 1 * 10 ^
-            ' 1 = 10. Math.Abs makes the result independent of the sign of width.
-            Dim newX As Double = Me.minX * 10 ^ (gp.x * Me.xFactor / Math.Abs(Me.width))
-            Dim newY As Double = Me.minY * 10 ^ (gp.y * Me.yFactor / Math.Abs(Me.height))
+            ' 1 = 10. The signed width and height match the forward mapping.
+            Dim newX As Double = Me.minX * 10 ^ (gp.x * Me.xFactor / Me.width)
+            Dim newY As Double = Me.minY * 10 ^ (gp.y * Me.yFactor / Me.height)
             Return New gPoint(newX, newY)
         End If
     End Function
@@ -329,6 +329,15 @@ Public Class LogarithmicScale
         serializer.Serialize(Me.NonLogScale, "NonLogScale")
         serializer.Serialize(Me.NonLogScalesStepX, "NonLogScalesStepX")
         serializer.Serialize(Me.NonLogScalesStepY, "NonLogScalesStepY")
+        serializer.Serialize(Me.BackColor, "BackColor")
+        serializer.Serialize(Me.BorderColor, "BorderColor")
+        serializer.Serialize(Me.TextColor, "TextColor")
+        serializer.Serialize(Me.LabelX, "LabelX")
+        serializer.Serialize(Me.LabelY, "LabelY")
+        serializer.Serialize(Me.Title, "Title")
+        serializer.Serialize(CInt(Me.AxesStyle), "AxesStyle")
+        serializer.Serialize(Me.ForEdit, "ForEdit")
+        serializer.Serialize(Me.IsTimeCurrent, "IsTimeCurrent")
     End Sub
 
     Public Overrides Function DeSerialize(ByVal deserializer As DeSerializer, ByVal fieldname As String, ByVal value As Object) As Boolean
@@ -363,6 +372,24 @@ Public Class LogarithmicScale
                 Me._NonLogScalesStepX = value
             ElseIf fieldname = "NonLogScalesStepY" Then
                 Me._NonLogScalesStepY = value
+            ElseIf fieldname = "BackColor" Then
+                Me._BackColor = value
+            ElseIf fieldname = "BorderColor" Then
+                Me._BorderColor = value
+            ElseIf fieldname = "TextColor" Then
+                Me._TextColor = value
+            ElseIf fieldname = "LabelX" Then
+                Me._LabelX = value
+            ElseIf fieldname = "LabelY" Then
+                Me._LabelY = value
+            ElseIf fieldname = "Title" Then
+                Me._Title = value
+            ElseIf fieldname = "AxesStyle" Then
+                Me.AxesStyle = CType(CInt(value), EnumAxesStyle)
+            ElseIf fieldname = "ForEdit" Then
+                Me._ForEdit = value
+            ElseIf fieldname = "IsTimeCurrent" Then
+                Me.IsTimeCurrent = value
             Else
                 Return False
             End If
@@ -373,7 +400,7 @@ Public Class LogarithmicScale
     Public Overrides Sub MatchProperties(ByVal _from As vdPrimary, ByVal thisdocument As vdDocument)
         MyBase.MatchProperties(_from, thisdocument)
         ' Copies backing fields rather than properties, so matching records no history.
-        Dim src As LogarithmicScale = _from
+        Dim src As LogarithmicScale = TryCast(_from, LogarithmicScale)
 
         If TypeOf src Is LogarithmicScale Then
             Me._minX = src.minX
@@ -405,7 +432,7 @@ Public Class LogarithmicScale
         ' The frame sits at the local origin and spans width by height; every entity here is
         ' built in local coordinates.
         Dim rect As New vdRect(Document, New gPoint, Me.width, Me.height, 0)
-        MyBase.MatchProperties(rect, Document)
+        rect.MatchProperties(Me, Document)
         rect.PenColor = Me.BorderColor
         rect.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
         ' While ForEdit is set, the fill is the half-transparent solid default. BackColor
@@ -448,8 +475,8 @@ Public Class LogarithmicScale
 
         ' Walks the Y values from minY upward and emits one horizontal line per pass. A line
         ' is major when the value is a whole decade (log mode) or a whole number (linear
-        ' mode), and minor otherwise. The body always runs once and stops only after Ki passes
-        ' maxY, so a zero or negative NonLogScalesStepY never ends the loop.
+        ' mode), and minor otherwise. The body always runs once and stops after Ki passes
+        ' maxY, or after that one pass when NonLogScalesStepY is zero or negative.
         Do
             Dim Y1 As gPoint = Me.GetGpointFromCurvePoint(Me.minX, Ki, True)
             Dim Y2 As gPoint = Me.GetGpointFromCurvePoint(Me.maxX, Ki, True)
@@ -557,7 +584,7 @@ Public Class LogarithmicScale
             If Me.IsInteger(NextKiRounded) AndAlso Not Me.NonLogScale Then
                 step1 = step1 * 10
             End If
-        Loop Until Ki > Me.maxY
+        Loop Until Ki > Me.maxY OrElse step1 <= 0
 
         If Me.NonLogScale Then
             step1 = Me.NonLogScalesStepX
@@ -566,7 +593,7 @@ Public Class LogarithmicScale
             step1 = 10 ^ Math.Floor(Math.Log10(Me.minX))
         End If
         If Me.NonLogScale Then
-            Ki = Me.minX - keep
+            Ki = Me.minX - Math.Floor(Me.minX)
         Else
             Ki = Me.minX
         End If
@@ -660,7 +687,7 @@ Public Class LogarithmicScale
             entities.Add(xLabel)
         End If
         If Me.LabelY IsNot Nothing AndAlso Me.LabelY.Length > 0 Then
-            Dim yLabel As New vdText(Me.Document, Me.LabelY, New gPoint(-8 * Me.TextHeightY * 2 / 3, Me.height / 2 * Me.TextHeightY * 2 / 3), Me.TextHeightY)
+            Dim yLabel As New vdText(Me.Document, Me.LabelY, New gPoint(-8 * Me.TextHeightY * 2 / 3, Me.height / 2), Me.TextHeightY)
             ' Turned a quarter turn so the Y title reads vertically.
             yLabel.Rotation = Math.PI / 2
             yLabel.HorJustify = VdConstHorJust.VdTextHorCenter
