@@ -71,7 +71,7 @@ Public Class GeneralSymbol
 
     Sub New(ByVal gs As GeneralSymbol)
         ' when clone set correct representing document
-        Dim doc As vdDocument = Me.Document
+        Dim doc As vdDocument = gs.Document
         _Insert = gs.Insert.Clone(doc)
         _Text = gs.Text.Clone(doc)
         _TextPossition = gs._TextPossition
