@@ -917,7 +917,7 @@ Public Class PlanViewport
         ' Dragging every corner grip at once counts as a pan, so a whole-shape drag keeps the page
         ' fixed rather than reshaping the outline.
         Dim corner As Boolean = mShape <> ShapeCircle AndAlso cornerVertices.Count > 0 AndAlso
-                                cornerVertices.All(Function(i) moved.Contains(i + 2))
+                                Enumerable.Range(0, cornerVertices.Count).All(Function(k) moved.Contains(k + 2))
 
         If moved.Contains(PanGripIndex) OrElse corner Then
             ' The inverse is taken before Origin moves, so the delta is turned into page units on
