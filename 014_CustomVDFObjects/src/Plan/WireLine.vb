@@ -631,6 +631,15 @@ Namespace Plan
             _UseArrowAtEnd = gs._UseArrowAtEnd
             _UseArrowAtStart = gs._UseArrowAtStart
             _ExcludeFromMeasurement = gs._ExcludeFromMeasurement
+            _SymbolAtEnd = gs._SymbolAtEnd
+
+            If Not gs._GroupedCircuits Is Nothing Then
+                _GroupedCircuits = gs._GroupedCircuits.Clone
+            End If
+
+            If Not gs._wireCodes Is Nothing Then
+                _wireCodes = gs._wireCodes.Clone
+            End If
 
             _PrintSymbolColor = gs._PrintSymbolColor
             _PrintSymbolLineWeight = gs._PrintSymbolLineWeight
@@ -915,7 +924,7 @@ Namespace Plan
         Public Overrides Sub MatchProperties(ByVal _from As vdPrimary, ByVal thisdocument As vdDocument)
             ' Parts are cloned against the source's document, not thisdocument.
             MyBase.MatchProperties(CType(_from, vdPrimary), _from.Document)
-            Dim ws As WireLine = CType(_from, WireLine)
+            Dim ws As WireLine = TryCast(_from, WireLine)
             If Not ws Is Nothing Then
                 WirePolyline = ws.WirePolyline.Clone(_from.Document)
                 _SymbolAtEnd = ws._SymbolAtEnd
