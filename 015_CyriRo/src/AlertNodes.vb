@@ -63,12 +63,12 @@ Public Class AlertNodes
 
                 ' Fields are read by position as date, device, info and node. Only the date and
                 ' device are required, and a missing info or node becomes an empty string.
-                Dim matches = Regex.Matches(line, """(.*?)""")
+                Dim matches = ParseQuotedCsvLine(line)
                 If matches.Count >= 2 Then ' Must at least have DateTime and Device
-                    Dim dateStr As String = matches(0).Groups(1).Value
-                    Dim deviceName As String = matches(1).Groups(1).Value
-                    Dim alertInfo As String = If(matches.Count >= 3, matches(2).Groups(1).Value, "")
-                    Dim node As String = If(matches.Count >= 4, matches(3).Groups(1).Value, "")
+                    Dim dateStr As String = matches(0)
+                    Dim deviceName As String = matches(1)
+                    Dim alertInfo As String = If(matches.Count >= 3, matches(2), "")
+                    Dim node As String = If(matches.Count >= 4, matches(3), "")
 
                     Dim alertDate As DateTime
                     ' The date must match the exact format that AppendAlert and
