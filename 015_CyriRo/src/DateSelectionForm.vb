@@ -68,7 +68,7 @@ Public Class DateSelectionForm
     End Property
 
     Private Sub DateSelectionForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        SetReportType(True)
+        SetReportType(rbnByDay.Checked)
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
