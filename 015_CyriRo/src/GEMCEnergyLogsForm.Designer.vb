@@ -37,6 +37,7 @@ Partial Class GEMCEnergyLogsForm
         AutoScaleDimensions = New SizeF(7F, 15F)
         AutoScaleMode = AutoScaleMode.Font
         ClientSize = New Size(800, 450)
+        Controls.Add(DocumentViewer1)
         Name = "GEMCEnergyLogsForm"
         Text = "MC Energy Logs"
         ResumeLayout(False)
