@@ -1241,7 +1241,7 @@ Partial Class GEMCFastLogsReport
         XrLabel15.StylePriority.UseFont = False
         XrLabel15.StylePriority.UsePadding = False
         XrLabel15.StylePriority.UseTextAlignment = False
-        XrLabel15.Text = "Avg (kWh)"
+        XrLabel15.Text = "kVAr"
         XrLabel15.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopCenter
         '
         'XrLabel16
@@ -1264,7 +1264,7 @@ Partial Class GEMCFastLogsReport
         XrLabel16.StylePriority.UseFont = False
         XrLabel16.StylePriority.UsePadding = False
         XrLabel16.StylePriority.UseTextAlignment = False
-        XrLabel16.Text = "Max (kWh)"
+        XrLabel16.Text = "Phase Volts"
         XrLabel16.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopCenter
         '
         'XrLabel17
@@ -1287,7 +1287,7 @@ Partial Class GEMCFastLogsReport
         XrLabel17.StylePriority.UseFont = False
         XrLabel17.StylePriority.UsePadding = False
         XrLabel17.StylePriority.UseTextAlignment = False
-        XrLabel17.Text = "Min (kWh)"
+        XrLabel17.Text = "Line Volts"
         XrLabel17.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopCenter
         '
         'XrLabel5
@@ -1333,7 +1333,7 @@ Partial Class GEMCFastLogsReport
         XrLabel6.StylePriority.UseFont = False
         XrLabel6.StylePriority.UsePadding = False
         XrLabel6.StylePriority.UseTextAlignment = False
-        XrLabel6.Text = "Min (kWh)"
+        XrLabel6.Text = "Line Volts"
         XrLabel6.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopCenter
         '
         'XrLabel7
@@ -1356,7 +1356,7 @@ Partial Class GEMCFastLogsReport
         XrLabel7.StylePriority.UseFont = False
         XrLabel7.StylePriority.UsePadding = False
         XrLabel7.StylePriority.UseTextAlignment = False
-        XrLabel7.Text = "Max (kWh)"
+        XrLabel7.Text = "Phase Volts"
         XrLabel7.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopCenter
         '
         'XrLabel8
@@ -1379,7 +1379,7 @@ Partial Class GEMCFastLogsReport
         XrLabel8.StylePriority.UseFont = False
         XrLabel8.StylePriority.UsePadding = False
         XrLabel8.StylePriority.UseTextAlignment = False
-        XrLabel8.Text = "Avg (kWh)"
+        XrLabel8.Text = "kVAr"
         XrLabel8.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopCenter
         '
         'GroupHeader1
