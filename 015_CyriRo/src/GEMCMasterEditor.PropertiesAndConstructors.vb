@@ -14,7 +14,7 @@ Partial Public Class GEMCMasterEditor
     End Property
     Public Property ReadOnlyMode As Boolean
         Get
-            Return Not _ReadOnlyMode
+            Return _ReadOnlyMode
         End Get
         Set(value As Boolean)
             _ReadOnlyMode = value
