@@ -134,7 +134,7 @@ Partial Public Class GEMCMasterEditor
                             ' If several meters share an index, the first one in the Meters list
                             ' gives the name.
                             Dim mtr As GEMCMaster.GEMCMeter = master.Meters.FirstOrDefault(Function(meter) meter.M_Index = log.MeterIndex)
-                            newdt.MeterDesc = mtr.M_Name
+                            If Not IsNothing(mtr) Then newdt.MeterDesc = mtr.M_Name
                         End If
                         fastlogds.dtFastLog.AdddtFastLogRow(newdt)
                     Next
@@ -212,7 +212,7 @@ Partial Public Class GEMCMasterEditor
                         newdt.MasterDesc = master.ToString
                         If Not IsNothing(master.Meters) Then
                             Dim mtr As GEMCMaster.GEMCMeter = master.Meters.FirstOrDefault(Function(meter) meter.M_Index = log.MeterIndex)
-                            newdt.MeterDesc = mtr.M_Name
+                            If Not IsNothing(mtr) Then newdt.MeterDesc = mtr.M_Name
                         End If
                         fastlogds.dtFastLog.AdddtFastLogRow(newdt)
                     Next
@@ -286,7 +286,7 @@ Partial Public Class GEMCMasterEditor
                         newdt.MasterDesc = master.ToString
                         If Not IsNothing(master.Meters) Then
                             Dim mtr As GEMCMaster.GEMCMeter = master.Meters.FirstOrDefault(Function(meter) meter.M_Index = log.MeterIndex)
-                            newdt.MeterDesc = mtr.M_Name
+                            If Not IsNothing(mtr) Then newdt.MeterDesc = mtr.M_Name
                         End If
                         fastlogds.dtFastLog.AdddtFastLogRow(newdt)
                     Next
@@ -329,7 +329,7 @@ Partial Public Class GEMCMasterEditor
                         newdt.MasterDesc = master.ToString
                         If Not IsNothing(master.Meters) Then
                             Dim mtr As GEMCMaster.GEMCMeter = master.Meters.FirstOrDefault(Function(meter) meter.M_Index = log.MeterIndex)
-                            newdt.MeterDesc = mtr.M_Name
+                            If Not IsNothing(mtr) Then newdt.MeterDesc = mtr.M_Name
                         End If
                         ' The totals rows go into a separate table, dtFastLogTotals, so the report
                         ' can show them apart from the Min, Avg and Max rows in dtFastLog.
@@ -421,7 +421,7 @@ Partial Public Class GEMCMasterEditor
                         newdt.MasterDesc = master.ToString
                         If Not IsNothing(master.Meters) Then
                             Dim mtr As GEMCMaster.GEMCMeter = master.Meters.FirstOrDefault(Function(meter) meter.M_Index = log.MeterIndex)
-                            newdt.MeterDesc = mtr.M_Name
+                            If Not IsNothing(mtr) Then newdt.MeterDesc = mtr.M_Name
                         End If
                         fastlogds.dtFastLog.AdddtFastLogRow(newdt)
                     Next
@@ -496,7 +496,7 @@ Partial Public Class GEMCMasterEditor
                         newdt.MasterDesc = master.ToString
                         If Not IsNothing(master.Meters) Then
                             Dim mtr As GEMCMaster.GEMCMeter = master.Meters.FirstOrDefault(Function(meter) meter.M_Index = log.MeterIndex)
-                            newdt.MeterDesc = mtr.M_Name
+                            If Not IsNothing(mtr) Then newdt.MeterDesc = mtr.M_Name
                         End If
                         fastlogds.dtFastLog.AdddtFastLogRow(newdt)
                     Next
@@ -569,7 +569,7 @@ Partial Public Class GEMCMasterEditor
                         newdt.MasterDesc = master.ToString
                         If Not IsNothing(master.Meters) Then
                             Dim mtr As GEMCMaster.GEMCMeter = master.Meters.FirstOrDefault(Function(meter) meter.M_Index = log.MeterIndex)
-                            newdt.MeterDesc = mtr.M_Name
+                            If Not IsNothing(mtr) Then newdt.MeterDesc = mtr.M_Name
                         End If
                         fastlogds.dtFastLog.AdddtFastLogRow(newdt)
                     Next
@@ -609,7 +609,7 @@ Partial Public Class GEMCMasterEditor
                         newdt.MasterDesc = master.ToString
                         If Not IsNothing(master.Meters) Then
                             Dim mtr As GEMCMaster.GEMCMeter = master.Meters.FirstOrDefault(Function(meter) meter.M_Index = log.MeterIndex)
-                            newdt.MeterDesc = mtr.M_Name
+                            If Not IsNothing(mtr) Then newdt.MeterDesc = mtr.M_Name
                         End If
                         fastlogds.dtFastLogTotals.AdddtFastLogTotalsRow(newdt)
                     Next
