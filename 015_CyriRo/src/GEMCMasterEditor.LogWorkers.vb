@@ -10,7 +10,7 @@ Partial Public Class GEMCMasterEditor
             Dim gemcMaster As GEMCMaster = Nothing
             gemcMaster = _selectedrow.DataBoundItem
             If gemcMaster IsNot Nothing AndAlso gemcMaster.Meters IsNot Nothing AndAlso gemcMaster.Meters.Count > 0 Then
-                Dim datesel As New DateSelectionForm
+                Using datesel As New DateSelectionForm
                 ' The dialog defaults to the last 24 hours in day mode and to today in time-window
                 ' mode.
                 datesel.StartDate = DateTime.Now.AddDays(-1)
@@ -60,6 +60,7 @@ Partial Public Class GEMCMasterEditor
                 Else
                     Return
                 End If
+                End Using
             Else
                 MessageBox.Show("The selected master device has no meters or has not been refreshed. Please refresh the master device and try again.",
                                 "Select a Meter",
