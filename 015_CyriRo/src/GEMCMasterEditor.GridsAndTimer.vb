@@ -192,7 +192,7 @@ Partial Public Class GEMCMasterEditor
 
                 If _selectedrow.Index > 0 And _selectedrow.Index < dgvMCMasters.RowCount + 1 Then
                     dgvMCMasters.Rows(_selectedrow.Index - 1).Selected = True
-                    dgvMCMasters.CurrentCell = _selectedrow.Cells(0)
+                    dgvMCMasters.CurrentCell = dgvMCMasters.Rows(idx - 1).Cells(0)
                 End If
 
                 dgvMCMasters_RefreshData()
@@ -228,7 +228,7 @@ Partial Public Class GEMCMasterEditor
 
                 If _selectedrow.Index >= 0 And _selectedrow.Index < dgvMCMasters.RowCount - 1 Then
                     dgvMCMasters.Rows(_selectedrow.Index + 1).Selected = True
-                    dgvMCMasters.CurrentCell = _selectedrow.Cells(0)
+                    dgvMCMasters.CurrentCell = dgvMCMasters.Rows(idx + 1).Cells(0)
                 End If
 
                 dgvMCMasters_RefreshData()
