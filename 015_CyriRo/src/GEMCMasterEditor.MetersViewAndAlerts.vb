@@ -51,7 +51,7 @@ Partial Public Class GEMCMasterEditor
     End Sub
 
     Private Sub MenuItem_Click(sender As Object, e As EventArgs)
-        If _main Is Nothing Then Exit Sub
+        If _main Is Nothing OrElse selReader Is Nothing Then Exit Sub
 
         Dim popalert As Boolean = False
         ' False selects select mode: the search stops at the first matching node, and a warning is
@@ -275,7 +275,7 @@ Partial Public Class GEMCMasterEditor
         ToolStripButton4.Visible = False
 
         ' _gemcrefreshrate is used directly as a combo index, so it must be within the item range.
-        ToolStripComboBox1.SelectedIndex = _main._gemcrefreshrate
+        If Not Me.Modal AndAlso _main IsNot Nothing Then ToolStripComboBox1.SelectedIndex = _main._gemcrefreshrate
         dgvMCMasters_BindData()
 
     End Sub
