@@ -413,7 +413,7 @@ Public Module ASNZS_MaxDemand
         If evChargers > 0 Then
             Dim ef As Double = 1
             If unitCalc Then
-                Select Case getASNZSTableC1Column(UnitsWith(nonCommunal))
+                Select Case getASNZSTableC1Column(UnitsWith(nonCommunal, EnumASNZSLoadKind.EVCharger))
                     Case 4
                         ef = 0.9
                     Case 5
