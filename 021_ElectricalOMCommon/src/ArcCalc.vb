@@ -174,13 +174,13 @@ Public Class ArcCalc
     End Property
 
     Public Function getMinGloveClass() As String
-        If V < 1000 Then
+        If V * 1000 < 1000 Then
             Return "00"
-        ElseIf V < 7500 Then
+        ElseIf V * 1000 < 7500 Then
             Return "0"
-        ElseIf V < 17000 Then
+        ElseIf V * 1000 < 17000 Then
             Return "1"
-        ElseIf V < 26500 Then
+        ElseIf V * 1000 < 26500 Then
             Return "2"
         Else
             Return "3"
@@ -1341,7 +1341,7 @@ Public Class ArcCalc
                     Dim x = getX()
                     Dim Icu As Double
                     Dim device_in = getDeviceIn(True, Icu)
-                    IaEffective = getLimitCurrent(device_in, Ia * 1000, 1, True, R, x, True, Icu, False) / 1000
+                    IaEffective = getLimitCurrent(device_in, Ia * 1000, 1, True, R, x, True, Icu, False)
                 End If
                 If StandardDC = EnumArcFlashStudyStandardDC.MaxPower Then
                     ' Arc power is half the system voltage (V kV × 1000 × 0.5) times the
@@ -1350,7 +1350,7 @@ Public Class ArcCalc
                     Dim E_des = E_des_n * getAcctualT(False)
 
                     If BoxSizeDC = EnumBoxSizeDC.OpenAir Then
-                        Max_e = E_des_n / (4 * Math.PI * DistancePerson * DistancePerson)
+                        Max_e = E_des / (4 * Math.PI * DistancePerson * DistancePerson)
                     Else
                         Dim k_box As Double = 0.127
                         Dim Size As Double = 100
@@ -1625,7 +1625,7 @@ Public Class ArcCalc
                 Dim x = getX()
                 Dim Icu As Double
                 Dim device_in = getDeviceIn(True, Icu)
-                IaEffective = getLimitCurrent(device_in, Ia * 1000, 1, True, R, x, True, Icu, False) / 1000
+                IaEffective = getLimitCurrent(device_in, Ia * 1000, 1, True, R, x, True, Icu, False)
             End If
 
             Dim D As Double
@@ -1647,7 +1647,7 @@ Public Class ArcCalc
                         k_box = 0.416
                         Size = 100 * 9.5
                     End If
-                    Dim dd = k_box * E_des_n * t / 1.2 - Size * Size
+                    Dim dd = k_box * E_des_n * t / 5.0208 - Size * Size
                     ' A non-positive dd means the threshold is not reached beyond the box
                     ' term, giving a boundary of 0.
                     If dd > 0 Then
