@@ -369,7 +369,9 @@ Public Class BS7909_6kVA
                 ' File.Exists returns False for a null or empty path, so an unset file name falls
                 ' through to Nothing without throwing.
                 If Me.Use_Signature AndAlso File.Exists(Me.Use_Signature_File) Then
-                    Return Functions.ImageToByte(New Bitmap(Me.Use_Signature_File), Nothing)
+                    Using bmp As New Bitmap(Me.Use_Signature_File)
+                        Return Functions.ImageToByte(bmp, Nothing)
+                    End Using
                 Else
                     Return Nothing
                 End If
