@@ -33,7 +33,7 @@ Public Class BS7909_G1
                 s.Comments.Add(def.Clone)
             Next
         End If
-        If G2_Pages IsNot Nothing AndAlso G2_Pages.Count > 0 Then
+        If G2_Pages IsNot Nothing Then
             ' The reflection loop copied the reference to the source list. Replacing it with a new
             ' list of cloned pages keeps edits to the copy off the source's pages.
             s.G2_Pages = New List(Of G2_Test_Results)
@@ -174,7 +174,7 @@ Public Class BS7909_G1
                     s.GetType().GetProperty(a.Name).SetValue(s, a.GetValue(Me, Nothing), Nothing)
                 End If
             Next
-            If Me.Items_Array IsNot Nothing AndAlso Me.Items_Array.Count > 0 Then
+            If Me.Items_Array IsNot Nothing Then
                 ' This replaces the list reference that the reflection loop shared with the
                 ' source.
                 s.Items_Array = New List(Of BS7909_Array)
