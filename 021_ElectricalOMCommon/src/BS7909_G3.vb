@@ -91,7 +91,9 @@ Public Class BS7909_G3
                 ' This returns Nothing when the signature is turned off, the file does not exist,
                 ' or the image fails to load.
                 If G3_Part3_Use_Signature AndAlso IO.File.Exists(G3_Part3_Use_Signature_File) Then
-                    Return Functions.ImageToByte(New Drawing.Bitmap(G3_Part3_Use_Signature_File), Nothing)
+                    Using bmp As New Drawing.Bitmap(G3_Part3_Use_Signature_File)
+                        Return Functions.ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
