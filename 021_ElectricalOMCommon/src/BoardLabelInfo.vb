@@ -49,13 +49,14 @@ Public Class BoardLabelInfo
 
         If (File.Exists(getFile())) Then
             Try
-                Dim stream As FileStream = File.OpenRead(getFile())
-                Dim fmt As New BinaryFormatter
-                Dim D As BoardLabelInfo
+                Using stream As FileStream = File.OpenRead(getFile())
+                    Dim fmt As New BinaryFormatter
+                    Dim D As BoardLabelInfo
 
-                D = fmt.Deserialize(stream)
-                stream.Close()
-                Return D
+                    D = fmt.Deserialize(stream)
+                    stream.Close()
+                    Return D
+                End Using
 
             Catch ex As Exception
                 Return Nothing
@@ -79,6 +80,7 @@ Public Class BoardLabelInfo
         ' skips them and they must be copied by hand.
         D.Show = Show
         D.UseInPlaceholders = UseInPlaceholders
+        D.Abbreviations = If(Abbreviations Is Nothing, Nothing, New Dictionary(Of String, String)(Abbreviations))
         Return D
     End Function
 
@@ -505,17 +507,17 @@ Public Class BoardLabelInfo
             End If
             If (ArcFlashEnergy) Then
                 checkLine(D2)
-                D2 = D2 & ar & Abbreviations("ArcFlashEnergy") & ": " & d.ArcCalcIsolator._schematic_e_rating & "cal/cm²"
+                D2 = D2 & ar & Abbreviations("ArcFlashEnergy") & ": " & D1.ArcCalcIsolator._schematic_e_rating & "cal/cm²"
 
             End If
             If (ArcFault) Then
                 checkLine(D2)
-                D2 = D2 & ar & Abbreviations("ArcFault") & ": " & d.ArcCalcIsolator._schematic_ia & "kA"
+                D2 = D2 & ar & Abbreviations("ArcFault") & ": " & D1.ArcCalcIsolator._schematic_ia & "kA"
 
             End If
             If (ArcWorkingDistance) Then
                 checkLine(D2)
-                D2 = D2 & ar & Abbreviations("ArcWorkingDistance") & ": " & d.ArcCalcIsolator.DistancePerson & "mm"
+                D2 = D2 & ar & Abbreviations("ArcWorkingDistance") & ": " & D1.ArcCalcIsolator.DistancePerson & "mm"
             End If
         End If
 
