@@ -954,12 +954,14 @@ Public Class BusbarBinder
 
     ReadOnly Property K_CPC_Basbar() As Object
         Get
+            If Me.CPCInregralCSA <= 0 Then Return 0
             Return Math.Round(Math.Sqrt(Me.I2t * 1000) / Me.CPCInregralCSA, 2)
         End Get
     End Property
 
     ReadOnly Property K_CPC_Case() As Object
         Get
+            If Me.CPCCasingCSA <= 0 Then Return 0
             Return Math.Round(Math.Sqrt(Me.I2t * 1000) / Me.CPCCasingCSA, 2)
         End Get
     End Property
