@@ -164,35 +164,14 @@ Public Class Cascading
 	''' The first value stored for a pair wins. Later ones are ignored.
 	''' </summary>
 	Public Shared Sub SetCascadingFound(up As DeviceIn, down As DeviceIn, value As Double)
-		If GlobalData._flag_thread_safe_prodectivedevice_deserialization Then
-			SyncLock GlobalData.CascadingsFound
-				If Not GlobalData.CascadingsFound.ContainsKey(up.Id) Then
-					GlobalData.CascadingsFound.Add(up.Id, New Dictionary(Of String, Double))
-				End If
-				If Not GlobalData.CascadingsFound.Item(up.Id).ContainsKey(down.Id) Then
-					GlobalData.CascadingsFound.Item(up.Id).Add(down.Id, value)
-				End If
-			End SyncLock
-			Return
-		End If
-
-		' Checks without the lock and again inside it, so the lock is taken only when adding.
-		If Not GlobalData.CascadingsFound.ContainsKey(up.Id) Then
-			SyncLock GlobalData.CascadingsFound
-				If Not GlobalData.CascadingsFound.ContainsKey(up.Id) Then
-					GlobalData.CascadingsFound.Add(up.Id, New Dictionary(Of String, Double))
-				End If
-			End SyncLock
-		End If
-		Dim _ID As Dictionary(Of String, Double) = GlobalData.CascadingsFound.Item(up.Id)
-		If _ID IsNot Nothing AndAlso Not _ID.ContainsKey(down.Id) Then
-			SyncLock GlobalData.CascadingsFound
-				If Not _ID.ContainsKey(down.Id) Then
-					GlobalData.CascadingsFound.Item(up.Id).Add(down.Id, value)
-				End If
-			End SyncLock
-		End If
-
+		SyncLock GlobalData.CascadingsFound
+			If Not GlobalData.CascadingsFound.ContainsKey(up.Id) Then
+				GlobalData.CascadingsFound.Add(up.Id, New Dictionary(Of String, Double))
+			End If
+			If Not GlobalData.CascadingsFound.Item(up.Id).ContainsKey(down.Id) Then
+				GlobalData.CascadingsFound.Item(up.Id).Add(down.Id, value)
+			End If
+		End SyncLock
 	End Sub
 	Sub New(X As XElement, Optional ForceID As String = Nothing)
 		_ID = X.Attribute("ID").Value
