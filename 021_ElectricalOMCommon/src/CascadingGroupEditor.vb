@@ -99,8 +99,8 @@ Public Class CascadingGroupEditor
     End Sub
 
     ''' <summary>
-    ''' Columns follow Ups and rows follow Downs. The save reads cell (iDown, iUp), so both lists
-    ''' must stay unchanged between building the table and saving it.
+    ''' Columns follow Ups and rows follow Downs. The save reads cell (iDown, iUp) using the
+    ''' copies of both lists taken when the table was built.
     ''' </summary>
     Private Sub ButtonCreateTable_Click(sender As Object, e As EventArgs) Handles ButtonCreateTable.Click
         FameliesUp.Clear()
@@ -306,7 +306,7 @@ Public Class CascadingGroupEditor
 
         ' loop up
         Dim iUp As Integer = 0
-        For Each up In Ups
+        For Each up In FameliesUp
             ' do we have the current up type
             ' if null create
             Dim xUpDevice As XElement = Nothing
@@ -324,7 +324,7 @@ Public Class CascadingGroupEditor
             Dim iDown As Integer = 0
             ' Dichiarato dentro il for Next del ciclo degli 'up', prima e' al di fuori
             Dim h As New Dictionary(Of String, Boolean)
-            For Each down In Downs
+            For Each down In FameliesDown
                 ' Only positive numeric cells are written. Empty, zero or non-numeric cells leave
                 ' any existing entry as it was, and CleanZeros only drops entries that end up with
                 ' no positive value.
@@ -349,7 +349,7 @@ Public Class CascadingGroupEditor
                         ' matching row wipes them, and later rows with the same Id append. For
                         ' example, one family added twice with ranges 0–63 A and 63–125 A ends up
                         ' as one CV element holding two R children.
-                        If xDownDevice.Attribute("R").Value = "True" Then
+                        If xDownDevice.Attribute("R").Value = "True" AndAlso down.Cascading_HasRatingRage Then
                             If Not h.ContainsKey(down.Id) Then h.Add(down.Id, True)
                             If h.Item(down.Id) Then
                                 xDownDevice.RemoveNodes()
@@ -357,13 +357,15 @@ Public Class CascadingGroupEditor
                             End If
 
                         Else
-                            ' A non-range entry is replaced whole, so its V and R attributes are
-                            ' rewritten rather than added to the old element.
+                            ' A non-range entry, or an entry now saved without a range, is replaced
+                            ' whole, so its V and R attributes are rewritten rather than added to
+                            ' the old element.
                             xDownDevice.Remove()
                             xDownDevice = New XElement("CV", New XAttribute("ID", down.Id), New XAttribute("R", down.Cascading_HasRatingRage.ToString))
                             xUpDevice.Add(xDownDevice)
                         End If
                     End If
+                    h(down.Id) = False
                     If down.Cascading_HasRatingRage Then
                         xDownDevice.Add(New XElement("R", New XAttribute("V", dg.Rows.Item(iDown).Cells.Item(iUp).Value), New XAttribute("F", down.Cascading_RatingRageFrom), New XAttribute("T", down.Cascading_RatingRageTo)))
                     Else
