@@ -131,9 +131,9 @@ Public Class CascadingUpDeviceHelperForm
                             r.Add(New XAttribute("OtherUP", ""))
                         End If
                         For Each d As DeviceFamelyXBinder In ListBox1.Items
-                            ' An Id already found in the joined text is skipped, so repeated list
+                            ' An Id already joined as a whole piece is skipped, so repeated list
                             ' items are stored once.
-                            If s.Contains(d.Id) = False Then
+                            If ("_" & s).Contains("_" & d.Id & "_") = False Then
                                 s &= d.Id & "_"
                             End If
                         Next
