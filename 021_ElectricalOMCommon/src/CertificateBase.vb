@@ -636,7 +636,7 @@ Imports ElectricalOMCommon.CertificateBase
         End Set
     End Property
     Public Function IsEICR() As Boolean
-        Return Category = EnumCertificateCategory.EICR OrElse Category = EnumCertificateCategory.EICR_Domestic OrElse Category = EnumCertificateCategory.EICR_22 OrElse Category = EnumCertificateCategory.EICR_Domestic_22 OrElse Category = EnumCertificateCategory.EICR_24 OrElse Category = EnumCertificateCategory.EICR_Domestic_24
+        Return Category = EnumCertificateCategory.EICR OrElse Category = EnumCertificateCategory.EICR_Domestic OrElse Category = EnumCertificateCategory.EICR_22 OrElse Category = EnumCertificateCategory.EICR_Domestic_22 OrElse Category = EnumCertificateCategory.EICR_24 OrElse Category = EnumCertificateCategory.EICR_Domestic_24 OrElse Category = EnumCertificateCategory.EICR_26 OrElse Category = EnumCertificateCategory.EICR_Domestic_26
     End Function
     Public Property CertificateDescription As String
         Get
