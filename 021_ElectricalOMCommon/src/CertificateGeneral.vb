@@ -56,7 +56,9 @@
         Get
             Try
                 If Accept1_Sign_use AndAlso IO.File.Exists(Accept_Sign_File) Then
-                    Return Functions.ImageToByte(New Bitmap(Accept_Sign_File), Nothing)
+                    Using bmp As New Bitmap(Accept_Sign_File)
+                        Return Functions.ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
                 'No sign file
