@@ -28,7 +28,7 @@ Public Class Chromosome
             _RunCostYear.Add(o, c._RunCostYear.Item(o))
         Next
         For Each o In c.RunCost.Keys
-            RunCost.Add(o, c.RunCost.Item(o))
+            RunCost.Add(o, New Generic.Dictionary(Of Integer, Double)(c.RunCost.Item(o)))
         Next
         CompareCost = c.CompareCost
         For Each g In c._genes
