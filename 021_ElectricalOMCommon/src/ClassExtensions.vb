@@ -245,7 +245,7 @@ Public Class VALVANIXLoadType
     End Sub
     Public Sub New(xe As XElement)
         ' All ten attributes must be present; a missing one throws a NullReferenceException and a
-        ' non-numeric one throws an InvalidCastException.
+        ' non-numeric one throws an InvalidCastException or a FormatException.
         Phase = CInt(xe.Attribute("Phase").Value)
         System = CBool(xe.Attribute("System").Value)
         ID = CStr(xe.Attribute("ID").Value)
@@ -254,8 +254,8 @@ Public Class VALVANIXLoadType
         Abbreviation = CStr(xe.Attribute("Abbreviation").Value)
         Visible = CBool(xe.Attribute("Visible").Value)
         Type = CInt(xe.Attribute("Type").Value)
-        Watts = CDbl(xe.Attribute("Watts").Value)
-        PF = CDbl(xe.Attribute("PF").Value)
+        Watts = Double.Parse(xe.Attribute("Watts").Value, Globalization.CultureInfo.InvariantCulture)
+        PF = Double.Parse(xe.Attribute("PF").Value, Globalization.CultureInfo.InvariantCulture)
     End Sub
     Public Function XElement() As XElement
         ' These attribute names must stay the same as the ones read by the XElement constructor,
