@@ -32,10 +32,10 @@ Public Class CurveEditor
             ElseIf res = DialogResult.Cancel Then
                 e.Cancel = True
             End If
-            ' Ends any running drawing action before the form goes away.
-            If Not e.Cancel Then
-                ActiveDoc.ActionRemoveAll(False)
-            End If
+        End If
+        ' Ends any running drawing action before the form goes away.
+        If Not e.Cancel Then
+            ActiveDoc.ActionRemoveAll(False)
         End If
     End Sub
     Private Sub CurveEditor_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -145,6 +145,7 @@ Public Class CurveEditor
     ''' </summary>
     Private Sub setLogScale()
 
+        LogScale = Nothing
         For Each ent As vdFigure In ActiveDoc.Model.Entities
             If TypeOf ent Is LogarithmicScale And Not ent.Deleted Then
                 LogScale = ent
@@ -175,6 +176,8 @@ Public Class CurveEditor
     Dim UnderImageSet As Boolean
     Private Sub setImage()
 
+        Image = Nothing
+        GroupBoxImageSettings.Enabled = False
         For Each ent As vdFigure In ActiveDoc.Model.Entities
             If TypeOf ent Is vdInsert And Not ent.Deleted Then
                 Image = DirectCast(ent, vdInsert)
@@ -201,6 +204,7 @@ Public Class CurveEditor
     Private Sub SetMax()
 
         If Not ActiveDoc Is Nothing Then
+            CurveMax = Nothing
             For Each ent As vdFigure In ActiveDoc.Model.Entities
                 If ent.Label = "max" AndAlso Not ent.Deleted Then
                     CurveMax = ent
@@ -215,9 +219,9 @@ Public Class CurveEditor
         If Not ActiveDoc Is Nothing Then
             SetMax()
             DataGridViewMaxCurve.Rows.Clear()
-            If Not CurveMax Is Nothing Then
-                ' Needs LogScale set whenever a max curve exists, because points are mapped
-                ' through it.
+            If Not CurveMax Is Nothing AndAlso Not LogScale Is Nothing Then
+                ' Points are mapped through LogScale, so without a chart the grid stays
+                ' empty.
                 Dim pts As gPoints = LogScale.getPointsFromPolyline(CurveMax)
                 Dim MultiX As Double = 1
                 Dim MultiY As Double = 1
@@ -243,6 +247,7 @@ Public Class CurveEditor
     Private Sub SetMin()
 
         If Not ActiveDoc Is Nothing Then
+            CurveMin = Nothing
             For Each ent As vdFigure In ActiveDoc.Model.Entities
                 If ent.Label = "min" AndAlso Not ent.Deleted Then
                     CurveMin = ent
@@ -257,7 +262,7 @@ Public Class CurveEditor
         If Not ActiveDoc Is Nothing Then
             SetMin()
             DataGridViewMinCurve.Rows.Clear()
-            If Not CurveMin Is Nothing Then
+            If Not CurveMin Is Nothing AndAlso Not LogScale Is Nothing Then
                 Dim MultiX As Double = 1
 
                 Dim MultiY As Double = 1
@@ -740,8 +745,8 @@ Public Class CurveEditor
     ''' Rejecting an empty or non-numeric value keeps the user in the cell until it is numeric.
     ''' </summary>
     Private Sub DataGridViewMaxCurve_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles DataGridViewMaxCurve.CellValidating, DataGridViewMinCurve.CellValidating
-        If Not CurveMax Is Nothing AndAlso e.RowIndex >= 0 Then
-            If sender.rows(e.RowIndex).cells(e.columnindex).value.ToString.Length <= 0 OrElse Not IsNumeric(sender.rows(e.RowIndex).cells(e.columnindex).value) Then
+        If Not If(sender Is DataGridViewMaxCurve, CurveMax, CurveMin) Is Nothing AndAlso e.RowIndex >= 0 Then
+            If e.FormattedValue Is Nothing OrElse e.FormattedValue.ToString.Length <= 0 OrElse Not IsNumeric(e.FormattedValue) Then
                 e.Cancel = True
             End If
         End If
