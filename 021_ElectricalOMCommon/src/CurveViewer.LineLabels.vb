@@ -131,6 +131,7 @@ Partial Public Class CurveViewer
             ' The classification is cleared whenever the menu closes, whether or not an item was
             ' chosen.
             _labels_classify = Nothing
+            Me.BeginInvoke(New Action(AddressOf strip.Dispose))
         End Sub
 
         strip.Show(BaseControl, at)
@@ -537,6 +538,7 @@ Partial Public Class CurveViewer
         AddHandler strip.Closed,
         Sub(m As Object, a As ToolStripDropDownClosedEventArgs)
             BaseControl.Focus()
+            Me.BeginInvoke(New Action(AddressOf strip.Dispose))
         End Sub
         strip.Show(BaseControl, at)
     End Sub
