@@ -323,6 +323,7 @@ Partial Public Class CurveViewer
                     desc.Update()
                     Entities.Add(desc)
                     TextList.Add(desc)
+                    If Not Viewlegend Then desc.visibility = MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum.Invisible
 
                     If ReportMode AndAlso TypeOf CurveInstance.Element Is Tree.TreeNode Then
                         Dim tnode As Tree.TreeNode = CurveInstance.Element
@@ -355,8 +356,8 @@ Partial Public Class CurveViewer
 
 
                     ' desc now holds the last text built, which is the description in report mode
-                    ' and the parameter line otherwise. The family and model lines were hidden
-                    ' when they were created.
+                    ' and the parameter line otherwise. The family, model and parameter lines were
+                    ' hidden when they were created.
                     If Not Viewlegend Then
                         _Box.visibility = MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum.Invisible
                         desc.visibility = MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum.Invisible
