@@ -497,6 +497,7 @@ Partial Class [CurveViewer]
             End If
             ' -1 appends. Any other value inserts at that position and must not exceed the list
             ' count.
+            _init_index = Init_Index
             If Init_Index = -1 Then
                 cv.CurveInstances.Add(Me)
             Else
