@@ -153,7 +153,7 @@ Partial Public Class CurveViewer
                     Ib.Label = DesignTxt & myRound(myIb, 2) & "A"
 
                     If PDViewer IsNot Nothing Then Ib.visibility = Not PDViewer.ToolStripButtonShowIb.Checked
-                    If minX < .Ib AndAlso maxX > .Ib Then ActiveDoc.Model.Entities.InsertAt(1, Ib)
+                    If minX < myIb AndAlso maxX > myIb Then ActiveDoc.Model.Entities.InsertAt(1, Ib)
 
                     m = .NonLimitedIscMaxStartingPoint
                     ActiveDoc.Model.Entities.RemoveItem(IscMax)
