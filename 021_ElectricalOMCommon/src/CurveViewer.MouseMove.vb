@@ -47,22 +47,22 @@ Partial Public Class CurveViewer
                         Dim i3 As Integer = 0
 
                         ' The selected device becomes the downstream curve and its
-                        ' _upstream_devise_for_GM the upstream one. The search stops after two
-                        ' matches, and if fewer than two are found no margin is drawn.
+                        ' _upstream_devise_for_GM the upstream one. The search stops once both
+                        ' are found, and if either is missing no margin is drawn.
                         For Each curveInstance1 As CurveInstance In CurveInstances
-                            If i3 = 2 Then Exit For
+                            If i3 = 3 Then Exit For
 
                             If curveInstance1.Element Is SelectedDeviceForGM Then
                                 nextInstance = curveInstance1
-                                i3 += 1
+                                i3 = i3 Or 1
                             ElseIf curveInstance1.Element Is SelectedDeviceForGM._upstream_devise_for_GM Then
                                 curveInstance = curveInstance1
-                                i3 += 1
+                                i3 = i3 Or 2
                             End If
                         Next
 
 
-                        If i3 < 2 Then
+                        If i3 < 3 Then
                             Return Nothing
                         End If
                     Else
@@ -96,6 +96,7 @@ Partial Public Class CurveViewer
                             Return Nothing
                         End If
                     Next
+                    If IsNothing(nextInstance.FigureMax) Then Return Nothing
                 End If
 
 
@@ -168,8 +169,9 @@ Partial Public Class CurveViewer
                 ' If the upstream minimum curve meets the line at or below 0.01 s, the maximum
                 ' curve is tried instead. If that misses the line, the minimum curve's point and
                 ' time are kept.
-                If Not curveInstance.FigureMin Is Nothing AndAlso tMax <= 0.01 Then
-                    cmax = curveInstance.FigureMax
+                Dim earthMode As Boolean = Me.PDViewer.ToolStripComboBoxCurves.SelectedIndex = 2 AndAlso Not curveInstance.FigureEarthMax Is Nothing
+                If Not If(earthMode, curveInstance.FigureEarthMin, curveInstance.FigureMin) Is Nothing AndAlso tMax <= 0.01 Then
+                    cmax = If(earthMode, curveInstance.FigureEarthMax, curveInstance.FigureMax)
 
                     pts = New gPoints
                     cmax.IntersectWith(ln, VdConstInters.VdIntOnBothOperands, pts)
