@@ -534,9 +534,9 @@ Partial Public Class CurveViewer
         ' right-justified, so it ends just before the line starts.
         am.InsertionPoint.x -= 1.25
         am.InsertionPoint.y -= 0.75
-        am.Update()
         am.PenColor.SystemColor = Color.DarkGray
         am.HorJustify = VdConstHorJust.VdTextHorRight
+        am.Update()
 
         DrawMark(am, render)
     End Sub
