@@ -60,7 +60,7 @@ Partial Public Class CurveViewer
         ActiveDoc.Redraw(True)
     End Sub
     Private Sub SettingsMenu_Opening(sender As Object, e As CancelEventArgs) Handles SettingsMenu.Opening
-        e.Cancel = True
+        e.Cancel = False
         If _ActiveLegend Is Nothing Then
             RemoveToolStripMenuItem.Enabled = False
             Return
