@@ -729,6 +729,7 @@ Public Class CustomAttributesEditor
                         End If
                     Next
                     newName = $"{name} ({maxIdx})"
+                    r.Cells(2).Value = newName
                 End If
                 ' Add or update entry
                 Dim existingEl = _doc.Root.Elements("CustomAttribute").FirstOrDefault(Function(el) el.Attribute("Guid").Value = guid)
@@ -792,7 +793,7 @@ Public Class CustomAttributesEditor
                 If _main.ProjectData.GlobalCustomAttributes IsNot Nothing Then
                     Dim _globals = TryCast(_main.ProjectData.GlobalCustomAttributes, Dictionary(Of String, (Name As String, Value As String, Cover As Boolean)))
                     For Each r As DataGridViewRow In dgvAttributes.Rows
-                        If r.Cells(0).Value IsNot Nothing AndAlso r.Cells(2).Value IsNot Nothing AndAlso _globals.ContainsKey(r.Cells(0).Value) Then
+                        If r.Cells(0).Value IsNot Nothing AndAlso r.Cells(2).Value IsNot Nothing Then
                             If _globals.ContainsKey(r.Cells(0).Value) Then
                                 _globals(r.Cells(0).Value) = (r.Cells(2).Value, r.Cells(3).Value, r.Cells(4).Value)
                             Else
