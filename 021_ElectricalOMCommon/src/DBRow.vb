@@ -106,7 +106,7 @@ Imports System.Drawing
     Public ReadOnly Property RCD_Amps As String
         Get
             If HasRCD Then
-                Return _element.RCD_TypeForUKForms
+                Return _element.RCD_AmpsForUKForms
             Else
                 Return "N/A"
             End If
@@ -1209,7 +1209,7 @@ Imports System.Drawing
             MOhms_LE = DefaultInsulationMOhmsTest
             MOhms_LL = DefaultInsulationMOhmsTest
             MOhms_LN = DefaultInsulationMOhmsTest
-            MOhms_LE = DefaultInsulationMOhmsTest
+            MOhms_NE = DefaultInsulationMOhmsTest
             InsulationVoltage = DefaultInsulationVoltageTest
         End If
 
