@@ -796,9 +796,9 @@ Public Class DBTest
                     OCPD_Rating = d.DeviceInSC.Rating
                 End If
                 If d.useIncomerSC AndAlso d.DeviceInIncomerSC.IDn_RCD(d._DeviceSettingsIncomer) > 0 Then
-                    RCD_BSEN = d.DeviceInSC.DeviceFamelyParent.Compliance
+                    RCD_BSEN = d.DeviceInIncomerSC.DeviceFamelyParent.Compliance
                     RCD_Poles = d.CPDPoles
-                    RCD_mA = d.DeviceInSC.IDn_RCD(d._DeviceSettingsIncomer)
+                    RCD_mA = d.DeviceInIncomerSC.IDn_RCD(d._DeviceSettingsIncomer)
                 ElseIf d._useIncomerEarth Then
                     RCD_BSEN = d.DeviceInIncomerRCD.DeviceFamelyParent.Compliance
                     RCD_Poles = d.type
@@ -865,6 +865,7 @@ Public Class DBTest
                         ' Imported rows arrive as clones and are unlocked so the design refresh
                         ' and later edits can apply to them.
                         DBr.IsLocked = False
+                        DBr.SetDBRow(True)
                     Else
                         DBr = New DBRow(db, Me, db.type)
                     End If
