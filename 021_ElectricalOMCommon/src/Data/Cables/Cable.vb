@@ -576,19 +576,18 @@ Public Class Cable
 
         ''' <summary>
         ''' Returns Object holding a Double. Worked example: copper, Size 1.5 gives 1000000 *
-        ''' 0.000000018 / 1.5 = 0.012. Aluminium at the same size gives 0.0193.
+        ''' 0.000000018 / 1.5 = 0.012. Aluminium at the same size gives about 0.0193.
         ''' </summary>
         Public Function getR() As Object
             Dim value As Object
             ' _cable is only set by the constructor that takes a Cable, so calling this on an
             ' instance built any other way throws.
             If _cable.ConductorMaterial = EnumConductorMaterial.Copper Then
-                ' The 4-decimal rounding loses precision at large sizes. Copper 300 gives 0.00006,
-                ' stored as 0.0001. Copper 1000 gives 0.000018, stored as 0. A Size of 0 yields
-                ' Infinity rather than an exception.
-                value = Math.Round(1000000 * roCu * 1 / Size, 4)
+                ' Rounding to 15 decimals keeps the small values of large sizes. Copper 1000 gives
+                ' 0.000018. A Size of 0 yields Infinity rather than an exception.
+                value = Math.Round(1000000 * roCu * 1 / Size, 15)
             ElseIf _cable.ConductorMaterial = EnumConductorMaterial.Aluminium Then
-                value = Math.Round(1000000 * roAl * 1 / Size, 4)
+                value = Math.Round(1000000 * roAl * 1 / Size, 15)
             Else
                 ' Any material other than copper or aluminium gets a resistance of 0.
                 value = 0
