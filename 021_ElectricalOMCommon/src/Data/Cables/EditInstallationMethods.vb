@@ -9,7 +9,9 @@ Public Class EditInstallationMethods
             ' The Bitmap keeps the file open for as long as the image lives.
             Dim myBitmap As New Bitmap(OFD.FileName)
             ' Image Load
+            Dim oldImage As Image = DirectCast(sender, PictureBox).Image
             sender.Image = myBitmap
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         End If
     End Sub
 
