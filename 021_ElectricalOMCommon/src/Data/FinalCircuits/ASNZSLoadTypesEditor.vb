@@ -241,6 +241,7 @@ Public Class ASNZSLoadTypesEditor
             Dim a As DialogResult = MessageBox.Show("Save changes?", "Message", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
             If a = Windows.Forms.DialogResult.Yes Then
                 ToolStripButtonSave.PerformClick()
+                If Me.Text.EndsWith("*") Then e.Cancel = True
             ElseIf a = Windows.Forms.DialogResult.Cancel Then
                 e.Cancel = True
             End If
