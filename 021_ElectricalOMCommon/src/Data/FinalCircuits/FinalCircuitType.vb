@@ -797,6 +797,7 @@ Public Class FinalCircuitType
 
         ntype._System = False
         ntype.XElement.Attributes("System").First.Value = ntype._System
+        ntype._XelementString = ntype.XElement.ToString
 
         Return ntype
 
