@@ -81,8 +81,9 @@ Namespace Data.FinalCircuits
             Dim numDecimalSeparator As String = culture.NumberFormat.CurrencySymbol
 
             ' Switches the calling thread to en-GB with "." as decimal separator before any type
-            ' is read, and the change stays on that thread after the constructor returns.
+            ' is read, and restores the original culture when the constructor returns.
             Thread.CurrentThread.CurrentCulture = New CultureInfo("en-GB")
+            Try
             Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator = "."
             'start now creating the DB
             _data = New Dictionary(Of String, Dictionary(Of String, VALVANIXLoadType))
@@ -109,6 +110,9 @@ Namespace Data.FinalCircuits
                 ' A missing file leaves both lists empty rather than throwing.
                 MsgBox("Error loading VALVANIX Load types. File not found:" & SourceFile)
             End If
+            Finally
+                Thread.CurrentThread.CurrentCulture = culture
+            End Try
         End Sub
 
         Public Shared Sub ImportTypesFromOpen(ByVal SourceFile As String)
