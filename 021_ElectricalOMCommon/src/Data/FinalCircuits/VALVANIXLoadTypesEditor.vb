@@ -103,9 +103,12 @@ Public Class VALVANIXLoadTypesEditor
         If Me.Text.EndsWith("*") Then
             Dim result As DialogResult = MessageBox.Show("Save changes?", "Message", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
             If result = DialogResult.Yes Then
-                ' The save runs synchronously. If it fails, its error is shown but the close still
-                ' goes ahead.
+                ' The save runs synchronously. If it fails, its error is shown and the form stays
+                ' open.
                 Me.ToolStripButtonSave.PerformClick()
+                If Me.Text.EndsWith("*") Then
+                    e.Cancel = True
+                End If
             ElseIf result = DialogResult.Cancel Then
                 e.Cancel = True
             End If
@@ -148,7 +151,7 @@ Public Class VALVANIXLoadTypesEditor
 
     Private Sub ContextMenuStrip1_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
 
-        If TreeView1.SelectedNode Is TreeView1.Nodes.Item(0) Or TreeView1.SelectedNode Is TreeView1.Nodes.Item(1) Then
+        If TreeView1.SelectedNode Is Nothing OrElse TreeView1.SelectedNode Is TreeView1.Nodes.Item(0) Or TreeView1.SelectedNode Is TreeView1.Nodes.Item(1) Then
             Me.AddToolStripMenuItem.Enabled = True
             Me.DeleteToolStripMenuItem.Enabled = False
             Me.MoveDownToolStripMenuItem.Enabled = False
@@ -170,6 +173,7 @@ Public Class VALVANIXLoadTypesEditor
             Else
                 If MessageBox.Show("Delete selected?", "Message", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
                     TreeView1.SelectedNode.Remove()
+                    IsSave()
                 End If
             End If
         End If
@@ -214,6 +218,7 @@ Public Class VALVANIXLoadTypesEditor
 
     Private Sub TextBoxID_TextChanged(sender As Object, e As EventArgs) Handles TextBoxID.TextChanged
         If Not Selecting Then
+            IsSave()
             FC.ID = TextBoxID.Text
             ' Editing the ID marks the entry as a system type, which then blocks its deletion.
             FC.System = True
@@ -351,7 +356,7 @@ Public Class VALVANIXLoadTypesEditor
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        If MessageBox.Show("Please confirm the import. You data will be replaced!", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning) = DialogResult.OK Then
+        If MessageBox.Show("Please confirm the import. You data will be replaced!", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
             Dim sv As New OpenFileDialog
             sv.Filter = "EOM ME data file|*.medat"
             If sv.ShowDialog() = DialogResult.OK Then
