@@ -1052,12 +1052,12 @@ Public Class DeviceFamelyXBinder
         Dim dx As XElement = Nothing
         For Each ds As XElement In x.Element("Discriminations").Elements
             ' With DeviceInIdOnly Nothing, this removes the first entry for this downstream
-            ' family. Otherwise it removes the first entry whose UpId matches, without
-            ' comparing DownId. Only one entry is removed per call.
+            ' family. Otherwise it removes the first entry for this downstream family whose
+            ' UpId matches. Only one entry is removed per call.
             If (DeviceInIdOnly Is Nothing) AndAlso (ds.Attribute("DownId").Value = down.Id) Then
                 dx = ds
                 Exit For
-            ElseIf (ds.Attribute("UpId") IsNot Nothing) AndAlso (ds.Attribute("UpId").Value = DeviceInIdOnly) Then
+            ElseIf (ds.Attribute("UpId") IsNot Nothing) AndAlso (ds.Attribute("UpId").Value = DeviceInIdOnly) AndAlso (ds.Attribute("DownId").Value = down.Id) Then
                 dx = ds
                 Exit For
             End If
