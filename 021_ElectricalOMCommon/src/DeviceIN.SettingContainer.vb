@@ -115,8 +115,12 @@ Partial Class DeviceIn
                                                     icdd2.relayCTPrimary = icdd.relayCTPrimary
                                                     icdd2.relayCTSecondary = icdd.relayCTSecondary
                                                     icdd2.Details = icdd.Details
+                                                    current(current.IndexOf(ict)) = ii
+                                                Else
+                                                    current.Add(ii)
+                                                    If (i = 1) Then Continue For
+                                                    MissingStagesNum = MissingStagesNum + 1
                                                 End If
-                                                current.Add(ii)
                                             End If
                                         End If
                                     End If
@@ -171,7 +175,7 @@ Partial Class DeviceIn
                         ' setting, the device container's own index is restored.
                         Dim __SelectedIndex As Integer = dnewdev._SelectedIndex
                         dnewdev._SelectedIndex = dc._SelectedIndex
-                        If (dnewdev.Selected Is Nothing) Then
+                        If (dnewdev._SelectedIndex < 0 OrElse dnewdev._SelectedIndex >= dnewdev.Settings.Count OrElse dnewdev.Selected Is Nothing) Then
                             dnewdev._SelectedIndex = __SelectedIndex
                         End If
                         dnewdev.Selected.SelectedSettingIndex = dc.Selected.SelectedSettingIndex
