@@ -49,7 +49,7 @@ Partial Public Class DeviceIn
                 Case DeviceFamely.EnumRelayType.VI
                     curr = (tms * 13.5R / Time + 1.0R)
                 Case DeviceFamely.EnumRelayType.EI
-                    curr = (10 ^ ((Math.Log10((0.808R * tms / 10.0R) * 80 / Time + 1) / 2.0R)))
+                    curr = (10 ^ ((Math.Log10(tms * 80 / Time + 1) / 2.0R)))
                 Case DeviceFamely.EnumRelayType.LTI
                     curr = (tms * 120 / Time + 1)
                 Case DeviceFamely.EnumRelayType.UI
@@ -189,8 +189,8 @@ Partial Public Class DeviceIn
             Dim firstRun = True  'первый проход
             Dim cplist As New List(Of CurvePoint)
             Dim tt As Double = 0
+            Dim maxScale As Integer = 10
             For j = 0 To 3
-                Dim maxScale As Integer = 10
                 For multiplier = 1 To 10
                     For scale_ = maxScale To 1 Step -1
                         ' The sample current is a multiple of the setting: (m·10^j)(1 +
@@ -271,10 +271,10 @@ Partial Public Class DeviceIn
                             Exit For
                         End If
                     End If
-                    ' CInt rounds 2.5 to even, so the step counts per multiplier are 10, 5, 2 and
-                    ' 1 across the four decades.
-                    maxScale = CInt(maxScale / 2)
                 Next
+                ' CInt rounds 2.5 to even, so the step counts per multiplier are 10, 5, 2 and
+                ' 1 across the four decades.
+                maxScale = CInt(maxScale / 2)
                 If RelayCurves(k - 1) = DeviceFamely.EnumRelayType.INST Then
                     If tt <= LawInstant Then
                         Exit For
