@@ -297,15 +297,17 @@ Partial Public Class DeviceIn
                 If DCIKM Then
                     For i As Integer = CPX0.Count - 1 To 1 Step -1
                         If CPX0(i) = CPX0(i - 1) Then
-                            Dim Y2 As Double = CPY0(i - 2)
-                            Dim Y1 As Double = CPY0(i - 1)
-                            Dim x2 As Double = CPX0(i - 2)
-                            Dim x1 As Double = CPX0(i - 1)
-                            Dim Sl As Double = (Math.Log10(Y1) - Math.Log10(Y2)) / (Math.Log10(x1) - Math.Log10(x2))
-                            CPX0(i) *= DC_Ikm
-                            CPX0(i - 1) *= DC_Ikm
-                            Dim Ny1 As Double = 10 ^ (GetY1FromSlobe(Sl, Math.Log10(CPX0(i - 1)), Math.Log10(x2), Math.Log10(Y2)))
-                            CPY0(i - 1) = Ny1
+                            If i >= 2 Then
+                                Dim Y2 As Double = CPY0(i - 2)
+                                Dim Y1 As Double = CPY0(i - 1)
+                                Dim x2 As Double = CPX0(i - 2)
+                                Dim x1 As Double = CPX0(i - 1)
+                                Dim Sl As Double = (Math.Log10(Y1) - Math.Log10(Y2)) / (Math.Log10(x1) - Math.Log10(x2))
+                                CPX0(i) *= DC_Ikm
+                                CPX0(i - 1) *= DC_Ikm
+                                Dim Ny1 As Double = 10 ^ (GetY1FromSlobe(Sl, Math.Log10(CPX0(i - 1)), Math.Log10(x2), Math.Log10(Y2)))
+                                CPY0(i - 1) = Ny1
+                            End If
                             Exit For
                         End If
                     Next
@@ -624,7 +626,7 @@ Partial Public Class DeviceIn
                         If Isccurrent_Tmin > 0 Then
                             Ii2Tcurrent *= Isccurrent_Tmin
                         Else
-                            Isccurrent_Tmax = 0.85
+                            Isccurrent_Tmin = 0.85
                             Ii2Tcurrent *= 0.85
                         End If
                         If SCTmin > 0 Then
@@ -1443,7 +1445,7 @@ Partial Public Class DeviceIn
 
                             If IcL > 0 Then
                                 If (Ii2Tcurrent > 0) OrElse (Not Ii2TExcIinstant) Then
-                                    If (Ii2Tcurrent = -1) AndAlso (I2Tcurrent > 0) AndAlso (iicurrent > 0) Then
+                                    If (Ii2Tcurrent < 0) AndAlso (I2Tcurrent > 0) AndAlso (iicurrent > 0) Then
                                         CPY0.Add(I2Tcurrent)
                                         Dim IcuPoint As Double
                                         If Icu415 < 0 Then
