@@ -422,14 +422,14 @@ Partial Public Class DeviceIn
             d1._crvE = _crvE
             d1._minOp = _minOp
             d1._mfr = _mfr
-            ' An existing override is shared by reference with the source, not duplicated.
+            ' An existing override is taken from the source and duplicated below.
             d1._details = _details
-            ' Deep-copy Details so the clone is independent of the source device's
-            ' family-level Details instance.  Only triggered by the file-plugin path
+            ' Deep-copy the override so the clone is independent of the source device's
+            ' Details instance.  Only triggered by the file-plugin path
             ' where _details was set at edit time; the file-data path keeps (_mfr, null)
             ' and inherits at runtime.
-            If d1._details Is Nothing AndAlso _mfr AndAlso d IsNot Nothing AndAlso d.DeviceFamelyParent IsNot Nothing Then
-                d1._details = d.DeviceFamelyParent.Details.Copy()
+            If _details IsNot Nothing Then
+                d1._details = _details.Copy()
             End If
             d1._tolMM = _tolMM
             d1._tolIMin = _tolIMin
@@ -743,6 +743,7 @@ Partial Public Class DeviceIn
             ' Container.SetControling(), and the new clone has no container yet.
             d1._SelectedSettingIndex = Me._SelectedSettingIndex
             d1._SettingType = Me._SettingType
+            d1._SettingValueType = Me._SettingValueType
             d1._slope = Me._slope
             d1._lw = Me._lw
             d1._lws = Me._lws
