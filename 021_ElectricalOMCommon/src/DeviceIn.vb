@@ -286,7 +286,7 @@ Partial Public Class DeviceIn
 						Dim labels = RelayReportLabels(cont.DeviceIn, cont.relay_curve_no, deviceSettingRelay)
 						tmpText += If(deviceSettingRelay.EFSetting, "Earth fault ", "") + cont.relay_curve_no.ToString + labels(0) + ". Curve type: " + deviceSettingRelay.CurveText + " | "
 						' Trip and Pickup are only added when both values came out above 0.
-						tmpText += labels(1) + ":" + deviceSettingRelay.Ir.ToString() + " | " + labels(2) + ":" + deviceSettingRelay.TMS.ToString + RelayMinOpTimeReportText(deviceSettingRelay) + If(IrRelayCurr > 0 AndAlso IrPrimar > 0, " | " + "Trip:" + IrPrimar.ToString + "A | Pickup:" + IrRelayCurr.ToString + "A", "") + vbCrLf
+						tmpText += labels(1) + ":" + deviceSettingRelay.Ir.ToString() + " | " + labels(2) + ":" + deviceSettingRelay.TMS.ToString + RelayMinOpTimeReportText(deviceSettingRelay) + If(IrRelayCurr > 0 AndAlso IrPrimar > 0, " | " + "Trip:" + IrPrimar.ToString + "A | Pickup:" + IrRelayCurr.ToString + "A", "") + br
 
 					End If
 				End If
