@@ -499,7 +499,7 @@ Public Class LogarithmicScale
                 line.StartPoint.x -= 1 * step2
 
 
-                MyBase.MatchProperties(line, Document)
+                line.MatchProperties(Me, Document)
                 Dim lineNumber As vdText
                 Dim lineText As vdText
                 ' Power style draws "10" with the exponent in smaller text above right of it.
@@ -545,7 +545,7 @@ Public Class LogarithmicScale
             Else
 
                 Dim line As New vdLine(Document, Y1, Y2)
-                MyBase.MatchProperties(line, Document)
+                line.MatchProperties(Me, Document)
                 line.Label = "p"
                 ' Minor lines go to the front of the list, ahead of the major lines and labels
                 ' appended later.
@@ -613,7 +613,7 @@ Public Class LogarithmicScale
                 Dim line As New vdLine(Document, X1, X2)
                 line.StartPoint.y -= 1 * step2
 
-                MyBase.MatchProperties(line, Document)
+                line.MatchProperties(Me, Document)
                 line.Label = "p"
                 If Me.NonLogScale Then
                     line.PenColor = Me.LinesColor
@@ -658,7 +658,7 @@ Public Class LogarithmicScale
             Else
 
                 Dim line As New vdLine(Document, X1, X2)
-                MyBase.MatchProperties(line, Document)
+                line.MatchProperties(Me, Document)
                 line.Label = "p"
                 entities.InsertAt(0, line)
                 line.PenColor = Me.LinesColor
