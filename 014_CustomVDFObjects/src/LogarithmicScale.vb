@@ -677,7 +677,7 @@ Public Class LogarithmicScale
             If Me.IsInteger(NextKiRounded) AndAlso Not Me.NonLogScale Then
                 step1 = step1 * 10
             End If
-        Loop Until Ki > Me.maxX
+        Loop Until Ki > Me.maxX OrElse step1 <= 0
 
         If Me.LabelX IsNot Nothing AndAlso Me.LabelX.Length > 0 Then
             ' Centred under the X axis, eight two-thirds text heights below it.
