@@ -1350,7 +1350,7 @@ Namespace Plan
         ''' </summary>
         Public Overrides Sub MatchProperties(_from As vdPrimary, thisdocument As vdDocument)
             MyBase.MatchProperties(_from, thisdocument)
-            Dim prim As BaseSymbol = _from
+            Dim prim As BaseSymbol = TryCast(_from, BaseSymbol)
             If Not prim Is Nothing Then
                 Me.Insert = CType(CType(prim._Insert, vdPrimary).Clone(thisdocument), vdInsert)
                 Me.Text = CType(CType(prim._Text, vdPrimary).Clone(thisdocument), vdMText)
