@@ -601,7 +601,7 @@ Namespace Plan
         Sub New(ByVal gs As WireLine)
             MyBase.New()
 
-            Dim doc As vdDocument = Document
+            Dim doc As vdDocument = gs.Document
 
             _Insert = gs.Insert.Clone(doc)
             _Text = gs.Text.Clone(doc)
