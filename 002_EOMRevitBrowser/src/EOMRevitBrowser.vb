@@ -273,6 +273,7 @@ Public Class PropertyChange
             ' document.
             OnCompleted(New EventArgs())
         Catch Ex As Exception
+            System.Windows.Forms.MessageBox.Show(Ex.Message, "Error Setting EOM Parameter!", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Sub
 
