@@ -94,6 +94,44 @@ Public Class FigureTests
         End Using
     End Sub
 
+    ' A linear chart from zero (width 200 for 0 to 50, height 100 for 0 to 400) puts its minimum at
+    ' the frame's corner and its maximum at the far corner, and reads a point back as its values.
+    <Fact>
+    Public Sub LinearChart_MapsItsRangeOntoItsFrameAndBack()
+        Dim chart As New LogarithmicScale
+        chart.SetUnRegisterDocument(NewDocument())
+        chart.setDocumentDefaults()
+        chart.NonLogScale = True
+        chart.width = 200 : chart.height = 100
+        chart.minX = 0 : chart.maxX = 50 : chart.minY = 0 : chart.maxY = 400
+
+        Dim low = chart.GetGpointFromCurvePoint(0, 0, True)
+        Dim high = chart.GetGpointFromCurvePoint(50, 400, True)
+        Assert.Equal({0.0, 0.0, 200.0, 100.0}, {low.x, low.y, high.x, high.y})
+        Dim back = chart.GetCurvePointFromGPoint(chart.GetGpointFromCurvePoint(20, 100))
+        Assert.Equal(20.0, back.x, 6)
+        Assert.Equal(100.0, back.y, 6)
+    End Sub
+
+    ' A linear chart whose grid steps are left at zero is drawn (one line each way) instead of
+    ' hanging the program.
+    <Fact>
+    Public Sub LinearChart_WithZeroStepsIsDrawn()
+        Dim doc = NewDocument()
+        Dim chart As New LogarithmicScale
+        chart.SetUnRegisterDocument(doc)
+        chart.setDocumentDefaults()
+        chart.NonLogScale = True
+        chart.minX = 0 : chart.maxX = 10 : chart.minY = 0 : chart.maxY = 10
+        chart.NonLogScalesStepX = 0 : chart.NonLogScalesStepY = 0
+
+        Dim ents As New vdEntities
+        ents.SetUnRegisterDocument(doc)
+        Dim fill = System.Threading.Tasks.Task.Run(Sub() chart.FillShapeEntities(ents))
+        Assert.True(fill.Wait(TimeSpan.FromSeconds(20)), "the gridlines never end")
+        Assert.Equal(2, ents.OfType(Of vdLine)().Count())
+    End Sub
+
     ' A wire drawn (in millimetres) from one plan symbol to another connects to both of them and
     ' measures its plan run in metres plus the drops from its height to each symbol's height.
     <Fact>
