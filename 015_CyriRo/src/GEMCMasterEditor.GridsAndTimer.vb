@@ -22,7 +22,7 @@ Partial Public Class GEMCMasterEditor
 
 
             If m IsNot Nothing AndAlso m.Meters IsNot Nothing AndAlso m.Meters.Count > 0 Then
-                Dim repform As New DateSelectionForm()
+                Using repform As New DateSelectionForm()
                 repform.ReportName = "FastLog"
                 repform.StartDate = Date.Now.AddDays(-1)
                 repform.EndDate = Date.Now
@@ -132,6 +132,7 @@ Partial Public Class GEMCMasterEditor
 
 
                 End If
+                End Using
             Else
                 MessageBox.Show("The selected master device has no meters or has not been refreshed. Please refresh the master device and try again.", "Select a Meter", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If

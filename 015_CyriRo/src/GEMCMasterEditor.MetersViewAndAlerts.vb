@@ -341,7 +341,7 @@ Partial Public Class GEMCMasterEditor
                 If dgvMCMasters.Rows.Count > e.RowIndex Then
                     selgemcmast = dgvMCMasters.Rows(e.RowIndex).DataBoundItem
                     If selgemcmast IsNot Nothing Then
-                        Dim ftpForm As New FtpDetailsForm With {
+                        Using ftpForm As New FtpDetailsForm With {
                             .PostingMethod = selgemcmast.FTP_PostingMethod,
                             .ServerUrl = selgemcmast.FTP_IP,
                             .PortNumber = selgemcmast.FTP_Port,
@@ -360,6 +360,7 @@ Partial Public Class GEMCMasterEditor
                             selgemcmast.FTP_Username = ftpForm.Username
                             selgemcmast.FTP_Password = ftpForm.Password
                         End If
+                        End Using
                     End If
                 End If
             End If
