@@ -272,7 +272,7 @@ Partial Public Class GEMCMasterEditor
         ' _main is declared As Object, so this member is resolved at run time and throws
         ' MissingMemberException if it is missing. The value stored is the combo index, not the
         ' seconds.
-        _main._gemcrefreshrate = ToolStripComboBox1.SelectedIndex
+        If _main IsNot Nothing Then _main._gemcrefreshrate = ToolStripComboBox1.SelectedIndex
 
     End Sub
 
