@@ -74,6 +74,20 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub MoveDownTwiceCarriesTheSelectedMasterOnDown()
+        Ui.Run(
+            Sub()
+                Dim first As GEMCMaster = NewMaster()
+                Dim second As New GEMCMaster("127.0.0.2", "8081", "admin", "pw") With {.Metcfg_Serial_Num = "MC2002"}
+                Dim third As New GEMCMaster("127.0.0.3", "8081", "admin", "pw") With {.Metcfg_Serial_Num = "MC3003"}
+                Dim editor As GEMCMasterEditor = OpenEditor(New TestMain(), first, second, third)
+                ToolButton(editor, "ToolStripButton6").PerformClick()
+                ToolButton(editor, "ToolStripButton6").PerformClick()
+                Assert.Equal(New GEMCMaster() {second, third, first}, editor._gemcmasters.ToArray())
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RefreshReadsTheDeviceIntoTheGridAndTheMeterTable()
         Using dev As New DeviceServer(Outputs)
             Ui.Run(
@@ -261,6 +275,36 @@ Public Class EditorTests
                     Assert.Contains("Master Device: Plant room (MC1001)", texts)
                     Assert.Contains("Amps", texts)
                     Assert.Contains("12", texts)
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FastLogReportTakesReadingsOfAMeterTheMasterDoesNotList()
+        Using ftp As New FtpServer()
+            Dim day As Date = Date.Today.AddDays(-1)
+            File.WriteAllText(Path.Combine(ftp.Folder, "MC1001_FastLog_" & day.ToString("yyyyMMdd") & ".csv"),
+                "DateTimeValue,MeterIndex,PhaseIndex,PhaseVolts,Amps" & vbCrLf &
+                day.ToString("yyyy-MM-dd") & " 10:00:00,3,1,229,11" & vbCrLf &
+                day.ToString("yyyy-MM-dd") & " 10:01:00,3,1,233,13" & vbCrLf)
+            Ui.Run(
+                Sub()
+                    Dim master As GEMCMaster = NewMaster()
+                    master.FTP_PostingMethod = "FTP" : master.FTP_IP = "127.0.0.1" : master.FTP_Port = ftp.Port.ToString()
+                    master.FTP_Username = "meters" : master.FTP_Password = "secret" : master.FTP_Directory = "/"
+                    Dim editor As GEMCMasterEditor = OpenEditor(New TestMain(), master)
+                    OnForm(Of DateSelectionForm)(
+                        Sub(f)
+                            f.ByDay = True
+                            f.StartDate = day
+                            f.EndDate = day
+                            Dim quantities As CheckedListBox = Find(Of CheckedListBox)(f, "clbFastLog")
+                            quantities.SetItemChecked(quantities.Items.IndexOf("Amps"), True)
+                            Find(Of Button)(f, "btnOK").PerformClick()
+                        End Sub)
+                    OnForm(Of Form)(Sub(box) box.Close(), "Error")
+                    ToolButton(editor, "tsbFastLog").PerformClick()
+                    Assert.Contains("12", PreviewTexts())
                 End Sub)
         End Using
     End Sub
