@@ -29,6 +29,39 @@ Public Class EditorJobTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The condition report's first page written to a MobileEOM export element reads back whole: the
+    ''' premises kind Other, the previous inspection date and the fields after them.
+    ''' </summary>
+    <Fact>
+    Public Sub ConditionReportPageOneReadsBackItsMobileEOMExport()
+        Using db As New TempDatabase
+            Dim uk As New UKForms With {._main = New TestResultsValueJobTests.TestMain}
+            uk.GridControl1.DataSource = New List(Of CertificateBase)
+            Dim c = UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2026, CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport, False)
+            Dim ctrl = CType(UKForms.GetCertificateControl(c), EICR_TabPages_26)
+            Dim frm As New CertificateForm
+            frm.Init(ctrl, c, uk)
+            Dim page = ctrl.EicR_Page11
+            CType(Member(page, "Check_Other"), DevExpress.XtraEditors.CheckEdit).Checked = True
+            CType(Member(page, "C_Date_Prev_Inspection"), DevExpress.XtraEditors.DateEdit).DateTime = New Date(2021, 3, 14)
+            CType(Member(page, "E_Summary"), Control).Text = "Satisfactory for continued use"
+            Dim x As New XElement("Certificate", New XAttribute("Report_installationDocument", ""))
+            page.SetToMobileEOM(x)
+
+            CType(Member(page, "Check_Domestic"), DevExpress.XtraEditors.CheckEdit).Checked = True
+            CType(Member(page, "C_Date_Prev_Inspection"), DevExpress.XtraEditors.DateEdit).DateTime = New Date(2024, 1, 1)
+            CType(Member(page, "E_Summary"), Control).Text = ""
+            Dim messages = Answering(Of Form)(Sub() page.FillMobileEOM(x), Nothing)
+
+            Assert.Empty(messages)
+            Assert.True(CType(Member(page, "Check_Other"), DevExpress.XtraEditors.CheckEdit).Checked)
+            Assert.False(CType(Member(page, "Check_Domestic"), DevExpress.XtraEditors.CheckEdit).Checked)
+            Assert.Equal(New Date(2021, 3, 14), CType(Member(page, "C_Date_Prev_Inspection"), DevExpress.XtraEditors.DateEdit).DateTime)
+            Assert.Equal("Satisfactory for continued use", CType(Member(page, "E_Summary"), Control).Text)
+        End Using
+    End Sub
+
     Public Shared ReadOnly Property Families As IEnumerable(Of Object())
         Get
             Return {
