@@ -107,6 +107,24 @@ Public Class EditorJobTests
         End Using
     End Sub
 
+    ''' <summary>A BS 7909 G1 certificate's schedule of test results shows the columns its layout is built for.</summary>
+    <Fact>
+    Public Sub BS7909G1ScheduleShowsItsOwnColumns()
+        Using db As New TempDatabase
+            Dim uk As New UKForms With {._main = New TestResultsValueJobTests.TestMain}
+            uk.GridControl1.DataSource = New List(Of CertificateBase)
+            Dim c As New BS7909_G1
+            Dim ctrl = CType(UKForms.GetCertificateControl(c), BS_7909_Tab_Page)
+            Dim frm As New CertificateForm
+            frm.Init(ctrl, c, uk)
+            Dim results = Member(ctrl, "DB_TestResults1")
+            For Each name In {"Fixed", "Adjust", "Final_Circuit"}
+                Assert.True(CType(Member(results, name), DevExpress.XtraGrid.Columns.GridColumn).Visible, name)
+            Next
+            Assert.True(CType(Member(results, "ConductedT"), DevExpress.XtraGrid.Views.BandedGrid.GridBand).Visible)
+        End Using
+    End Sub
+
     Public Shared ReadOnly Property Certificates2026 As IEnumerable(Of Object())
         Get
             Return {New Object() {CInt(CertificateBase.EnumCertificateType.ElectricalInstallation)},
