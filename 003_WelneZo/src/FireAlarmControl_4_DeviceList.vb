@@ -17,6 +17,7 @@ Public Class FireAlarmControl_4_DeviceList
     Public Sub Close()
         _ukctrl = Nothing
         _cert = Nothing
+        _isInit = False
         EngineersData = Nothing
         engineers_Positions_Dic = Nothing
 
@@ -29,6 +30,7 @@ Public Class FireAlarmControl_4_DeviceList
             _ukctrl = ukctrl
             _cert = cert
             LoadData(cert, ukctrl)
+            _isInit = True
         End If
     End Sub
 
@@ -127,7 +129,7 @@ Public Class FireAlarmControl_4_DeviceList
     End Sub
 
     Public Sub FillEngineers()
-        engineers_Positions_Dic.Clear()
+        engineers_Positions_Dic = New Dictionary(Of Integer, String)
 
         EngineersData = UKForms.EngineersTA.GetData()
 
