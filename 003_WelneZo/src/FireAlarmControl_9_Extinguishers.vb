@@ -12,6 +12,7 @@ Public Class FireAlarmControl_9_Extinguishers
     Public Sub Close()
         _ukctrl = Nothing
         _cert = Nothing
+        _isInit = False
         EngineersData = Nothing
         engineers_Positions_Dic = Nothing
 
@@ -24,6 +25,7 @@ Public Class FireAlarmControl_9_Extinguishers
         _ukctrl = ukctrl
         _cert = cert
         LoadData(cert, ukctrl)
+        _isInit = True
     End Sub
     Public Shared Sub setDateFormt(dateEd As DevExpress.XtraEditors.DateEdit)
         dateEd.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
@@ -142,6 +144,7 @@ Public Class FireAlarmControl_9_Extinguishers
             engineers_Positions_Dic.Add(comboBox.Properties.Items.Count - 1, row.Title)
         Next
 
+        RemoveHandler comboBox.SelectedIndexChanged, AddressOf EngineerSelected
         AddHandler comboBox.SelectedIndexChanged, AddressOf EngineerSelected
     End Sub
 
