@@ -124,11 +124,13 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 ' decides the automatic tick below.
                 Designer_1.Tag = ElectricalOMCommon.CertificateBase.getRelativeFilePath(FM.SelectionEngineer._row.SignatureFile)
                 Try
-                    ' The tick is only ever switched on here. If the newly chosen engineer has no
-                    ' signature file, an existing tick is left unchanged. A failure in this block
-                    ' only skips the automatic tick.
+                    ' The tick follows the file: if the newly chosen engineer has no signature
+                    ' file, an existing tick is cleared. A failure in this block only skips the
+                    ' automatic tick.
                     If System.IO.File.Exists(ElectricalOMCommon.CertificateBase.getRelativeFilePath(FM.SelectionEngineer._row.SignatureFile)) Then
                         Design_1_Sign_Use.Checked = True
+                    Else
+                        Design_1_Sign_Use.Checked = False
                     End If
                 Catch ex As System.Exception
                 End Try
@@ -170,6 +172,8 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 Try
                     If System.IO.File.Exists(ElectricalOMCommon.CertificateBase.getRelativeFilePath(FM.SelectionEngineer._row.SignatureFile)) Then
                         Design_2_Sign_Use.Checked = True
+                    Else
+                        Design_2_Sign_Use.Checked = False
                     End If
                 Catch ex As System.Exception
                 End Try
@@ -208,6 +212,8 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 Try
                     If System.IO.File.Exists(ElectricalOMCommon.CertificateBase.getRelativeFilePath(FM.SelectionEngineer._row.SignatureFile)) Then
                         Constructor_1_Sign_Use.Checked = True
+                    Else
+                        Constructor_1_Sign_Use.Checked = False
                     End If
                 Catch ex As System.Exception
                 End Try
@@ -246,6 +252,8 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 Try
                     If System.IO.File.Exists(ElectricalOMCommon.CertificateBase.getRelativeFilePath(FM.SelectionEngineer._row.SignatureFile)) Then
                         Inspector_1_Sign_Use.Checked = True
+                    Else
+                        Inspector_1_Sign_Use.Checked = False
                     End If
                 Catch ex As System.Exception
                 End Try
@@ -284,6 +292,8 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 Try
                     If System.IO.File.Exists(ElectricalOMCommon.CertificateBase.getRelativeFilePath(FM.SelectionEngineer._row.SignatureFile)) Then
                         Inspector_2_Sign_Use.Checked = True
+                    Else
+                        Inspector_2_Sign_Use.Checked = False
                     End If
                 Catch ex As System.Exception
                 End Try
