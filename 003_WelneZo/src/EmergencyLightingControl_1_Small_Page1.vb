@@ -148,12 +148,14 @@ Public Class EmergencyLightingControl_1_Small_Page1
                 Designer_1.Text = frm.GetSelectionFullName
                 Position_1.Text = frm.GetSelection.Qualification
                 If frm.SelectionEngineer() IsNot Nothing Then
-                    ' The path is stored even when the file is missing. Use is only ticked when
-                    ' the file exists, and it is never cleared here.
+                    ' The path is stored even when the file is missing. Use is ticked only when
+                    ' the file exists, and cleared otherwise.
                     Designer_1.Tag = frm.SelectionEngineer()._row.SignatureFile
                     Try
                         If System.IO.File.Exists(frm.SelectionEngineer()._row.SignatureFile) Then
                             Design_1_Sign_Use.Checked = True
+                        Else
+                            Design_1_Sign_Use.Checked = False
                         End If
                     Catch ex As Exception
 
