@@ -84,9 +84,9 @@ Public Class EmergencyLightingControl_3_Records2025
                                                        ' FillCertificate saves it either way.
                                                        _competentSignFile = CertificateBase.getRelativeFilePath(_field(engineer, "SignatureFile"))
                                                        Try
-                                                           ' This only ever ticks the box; a missing file or a
-                                                           ' failing path check leaves it as it was.
-                                                           If File.Exists(_competentSignFile) Then _competentSignUse.Checked = True
+                                                           ' The box follows the file; a failing path check
+                                                           ' leaves it as it was.
+                                                           _competentSignUse.Checked = File.Exists(_competentSignFile)
                                                        Catch ex As Exception
                                                        End Try
                                                    End Sub),
