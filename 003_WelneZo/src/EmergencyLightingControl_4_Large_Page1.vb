@@ -172,10 +172,12 @@ Public Class EmergencyLightingControl_4_Large_Page1
                     Designer_1.Tag = f.SelectionEngineer._row.SignatureFile
 
                     Try
-                        ' This only ever switches the signature on. A missing file leaves the box
-                        ' as it was.
+                        ' The signature is switched on only when the file exists, and off when it
+                        ' is missing.
                         If IO.File.Exists(f.SelectionEngineer._row.SignatureFile) Then
                             Design_1_Sign_Use.Checked = True
+                        Else
+                            Design_1_Sign_Use.Checked = False
                         End If
                     Catch ex As Exception
 
