@@ -105,13 +105,15 @@ Public Class EmergencyLightingControl_4_Large_Page3
 				Position_1.Text = ec.GetSelection.Qualification
 
 				If ec.SelectionEngineer IsNot Nothing Then
-					' The path is stored even if the file is missing. The Use box is only ever
-					' ticked here, never cleared.
+					' The path is stored even if the file is missing. The Use box is ticked
+					' only when the file exists.
 					Designer_1.Tag = ec.SelectionEngineer._row.SignatureFile
 					' Any error while checking the file leaves the Use box unchanged.
 					Try
 						If System.IO.File.Exists(ec.SelectionEngineer._row.SignatureFile) Then
 							Design_1_Sign_Use.Checked = True
+						Else
+							Design_1_Sign_Use.Checked = False
 						End If
 					Catch ex As Exception
 
@@ -137,6 +139,8 @@ Public Class EmergencyLightingControl_4_Large_Page3
 					Try
 						If System.IO.File.Exists(ec.SelectionEngineer._row.SignatureFile) Then
 							Review_Sing_use.Checked = True
+						Else
+							Review_Sing_use.Checked = False
 						End If
 					Catch ex As Exception
 
