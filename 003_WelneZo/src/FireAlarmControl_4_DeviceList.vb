@@ -113,11 +113,13 @@ Public Class FireAlarmControl_4_DeviceList
             ' FillCertificate saves it.
             ComboBoxEdit_Inspector.Tag = row.SignatureFile
 
-            ' This only ever ticks the signature box. A missing file or an exception from
+            ' The signature box is ticked only when the file exists. An exception from
             ' File.Exists leaves the box as it was.
             Try
                 If System.IO.File.Exists(row.SignatureFile) Then
                     cb.Checked = True
+                Else
+                    cb.Checked = False
                 End If
             Catch ex As Exception
 
@@ -195,6 +197,8 @@ Public Class FireAlarmControl_4_DeviceList
                 Try
                     If System.IO.File.Exists(l.SelectionEngineer()._row.SignatureFile) Then
                         CheckEdit_Signature.Checked = True
+                    Else
+                        CheckEdit_Signature.Checked = False
                     End If
                 Catch ex As Exception
 
