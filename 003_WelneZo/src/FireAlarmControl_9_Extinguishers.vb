@@ -99,10 +99,12 @@ Public Class FireAlarmControl_9_Extinguishers
             ComboBox.Tag = row.SignatureFile
 
             Try
-                ' This only ever ticks the box and never clears it. If the file check throws, the
+                ' The box is ticked only when the file exists. If the file check throws, the
                 ' box is left as it was.
                 If IO.File.Exists(row.SignatureFile) Then
                     CheckEdit.Checked = True
+                Else
+                    CheckEdit.Checked = False
                 End If
             Catch ex As Exception
             End Try
@@ -181,6 +183,8 @@ Public Class FireAlarmControl_9_Extinguishers
                 Try
                     If IO.File.Exists(ele.SelectionEngineer._row.SignatureFile) Then
                         Me.CheckEdit_Signature.Checked = True
+                    Else
+                        Me.CheckEdit_Signature.Checked = False
                     End If
                 Catch er As Exception
                 End Try
