@@ -115,4 +115,12 @@ Public Class EmailRelayTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SubmissionAddressWithCapitalsIsAcceptedAndADomainWithoutADotIsNot()
+        Using f As New EmailSubmission
+            Assert.True(f.IsEmail("John.Smith@Example.co.uk"))
+            Assert.False(f.IsEmail("john@example"))
+        End Using
+    End Sub
+
 End Class
