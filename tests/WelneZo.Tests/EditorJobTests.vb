@@ -213,6 +213,17 @@ Public Class EditorJobTests
         End Using
     End Sub
 
+    ''' <summary>The supply panel writes its description back, as the extra supplies dialog saves it.</summary>
+    <Fact>
+    Public Sub SupplyPanelSavesItsDescription()
+        Using p As New ExtraSupplySettings_26
+            CType(Member(p, "TextEditSupplyDescription"), Control).Text = "Standby generator"
+            Dim s As New SupplySettings
+            p.Fill(s)
+            Assert.Equal("Standby generator", s.Description)
+        End Using
+    End Sub
+
     Friend Shared Function PdfText(file As String) As String
         Using p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & file & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Return p.StandardOutput.ReadToEnd()
