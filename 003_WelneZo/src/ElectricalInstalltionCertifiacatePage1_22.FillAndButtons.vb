@@ -397,6 +397,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 TextEditPostCode.Text = rr.PostCode
             End If
         End If
+        f.Dispose()
     End Sub
 
 
@@ -417,6 +418,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
                 TextEditInstallationPostCode.Text = rr.PostCode
             End If
         End If
+        f.Dispose()
     End Sub
 
     Private Sub BarButtonItem1_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItem1.ItemClick
