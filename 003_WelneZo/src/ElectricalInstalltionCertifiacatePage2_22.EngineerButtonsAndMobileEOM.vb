@@ -60,6 +60,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2_22
                 Design_1_Reg.Text = row.RegNo
             End If
         End If
+        dlg.Dispose()
     End Sub
 
     ''' <summary>
@@ -79,6 +80,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2_22
                 Design_2_Reg.Text = row.RegNo
             End If
         End If
+        dlg.Dispose()
     End Sub
 
     ''' <summary>
@@ -98,6 +100,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2_22
                 Construction_reg.Text = row.RegNo
             End If
         End If
+        dlg.Dispose()
     End Sub
 
     ''' <summary>
@@ -117,6 +120,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2_22
                 Inspection_reg.Text = row.RegNo
             End If
         End If
+        dlg.Dispose()
     End Sub
     ''' <summary>
     ''' Loads this page from a mobile record. ExtraSupplySettings1 is loaded first. Then the fields
