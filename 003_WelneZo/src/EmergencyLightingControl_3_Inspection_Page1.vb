@@ -127,6 +127,7 @@ Public Class EmergencyLightingControl_3_Inspection_Page1
                 Next
             End If
         End If
+        f.Dispose()
     End Sub
 
     Private Sub ToolStripButton_Remove_Click(sender As Object, e As EventArgs) Handles ToolStripButton_Remove.Click
@@ -173,5 +174,6 @@ Public Class EmergencyLightingControl_3_Inspection_Page1
                 End If
             End If
         End If
+        f.Dispose()
     End Sub
 End Class
