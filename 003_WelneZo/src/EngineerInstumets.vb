@@ -50,6 +50,7 @@ Public Class EngineerInstumets
         Dim frm As New TestInstrumentDevicesList
         frm.ShowDialog()
         SettInstruments()
+        frm.Dispose()
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
