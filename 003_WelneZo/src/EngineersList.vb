@@ -50,6 +50,7 @@ Public Class EngineersList
         Else
             MessageBox.Show("Select a company first", "Message", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
+        f.Dispose()
 
     End Sub
 
@@ -194,6 +195,7 @@ Public Class EngineersList
                     er.ItemArray = erCopy
                     GridControl1.RefreshDataSource()
                 End If
+                f.Dispose()
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -228,5 +230,6 @@ Public Class EngineersList
         If SelectedCompanyID IsNot Nothing Then
             SearchLookUpEdit1.EditValue = SelectedCompanyID
         End If
+        f.Dispose()
     End Sub
 End Class
