@@ -179,6 +179,7 @@ Public Class FireAlarmControl_4_DeviceList
 
             End If
         End If
+        l.Dispose()
     End Sub
 
     Private Sub SimpleButton_InspectorList_Click(sender As Object, e As EventArgs) Handles SimpleButton_InspectorList.Click
@@ -210,6 +211,7 @@ Public Class FireAlarmControl_4_DeviceList
         ' The combo list is reloaded from the table after the dialog closes, whether or not OK was
         ' pressed.
         FillEngineers()
+        l.Dispose()
     End Sub
 
 End Class
