@@ -99,6 +99,7 @@ Public Class FireAlarmControl_5_Inspection_Page1
                 TextEdit_InstallationPostCode.Text = address.PostCode
             End If
         End If
+        addressDialog.Dispose()
     End Sub
 
     Private Sub Objectives_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
