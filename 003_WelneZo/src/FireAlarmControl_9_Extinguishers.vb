@@ -164,6 +164,7 @@ Public Class FireAlarmControl_9_Extinguishers
                 J_PostCode.Text = row.PostCode
             End If
         End If
+        ele.Dispose()
     End Sub
 
     Private Sub SimpleButton_InspectorList_Click(sender As Object, e As EventArgs) Handles SimpleButton_InspectorList.Click
@@ -193,6 +194,7 @@ Public Class FireAlarmControl_9_Extinguishers
         ' The engineer list is reloaded after the dialog closes, whatever the result, so the combo
         ' matches the stored table again.
         FillEngineers()
+        ele.Dispose()
     End Sub
 
 End Class
