@@ -236,7 +236,7 @@ Partial Public Class ElectricalInstalltionCertifiacatePage2
             SetXElementValue(x, "Report_inspectionRegNumber", , Inspection_reg.Text, True)
             SetXElementValue(x, "Report_inspectionTelephoneNumber", , Inspection_tel.Text, True)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
