@@ -266,8 +266,8 @@ Partial Class EmergencyLightingControl_3_Inspection_Page1
         Me.TestedDate.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.TestedDate.Properties.DisplayFormat.FormatString = ""
         Me.TestedDate.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.TestedDate.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.TestedDate.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.TestedDate.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.TestedDate.Size = New System.Drawing.Size(120, 20)
         Me.TestedDate.TabIndex = 71
@@ -434,8 +434,8 @@ Partial Class EmergencyLightingControl_3_Inspection_Page1
         Me.Designer_1_Date.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.Designer_1_Date.Properties.DisplayFormat.FormatString = ""
         Me.Designer_1_Date.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.Designer_1_Date.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.Designer_1_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.Designer_1_Date.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.Designer_1_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.Designer_1_Date.Properties.Mask.UseMaskAsDisplayFormat = True
         Me.Designer_1_Date.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.Designer_1_Date.Size = New System.Drawing.Size(120, 20)

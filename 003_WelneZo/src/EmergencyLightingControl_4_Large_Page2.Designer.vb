@@ -210,8 +210,8 @@ Partial Class EmergencyLightingControl_4_Large_Page2
         Review_Date.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Review_Date.Properties.DisplayFormat.FormatString = ""
         Review_Date.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Review_Date.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Review_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Review_Date.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Review_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Review_Date.Properties.Mask.UseMaskAsDisplayFormat = True
         Review_Date.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
         Review_Date.Size = New Size(120, 20)
@@ -315,8 +315,8 @@ Partial Class EmergencyLightingControl_4_Large_Page2
         Designer_1_Date.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Designer_1_Date.Properties.DisplayFormat.FormatString = ""
         Designer_1_Date.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Designer_1_Date.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Designer_1_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Designer_1_Date.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Designer_1_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Designer_1_Date.Properties.Mask.UseMaskAsDisplayFormat = True
         Designer_1_Date.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
         Designer_1_Date.Size = New Size(120, 20)
