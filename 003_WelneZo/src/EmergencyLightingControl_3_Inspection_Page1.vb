@@ -78,14 +78,14 @@ Public Class EmergencyLightingControl_3_Inspection_Page1
         c.StandbyGeneratorSystem = CheckEdit_StandbyGeneratorSystem.Checked
         c.RelatedDocs = MemoEdit_RelatedDocuments.Text
         c.NextInspection = I_NextInspection.Text
-        _cert.Accept_name = Designer_1.Text
-        _cert.Accept_possition = Position_1.Text
-        _cert.Accept1_Sign_use = Design_1_Sign_Use.Checked
+        c.Accept_name = Designer_1.Text
+        c.Accept_possition = Position_1.Text
+        c.Accept1_Sign_use = Design_1_Sign_Use.Checked
         ' The signature file path travels in the name editor's Tag, set by LoadData or by the
         ' engineer picker.
-        _cert.Accept_Sign_File = Designer_1.Tag
+        c.Accept_Sign_File = Designer_1.Tag
         ' Stored as short date text in the current culture, so the time of day is dropped.
-        _cert.Accept_Date = Designer_1_Date.DateTime.ToShortDateString
+        c.Accept_Date = Designer_1_Date.DateTime.ToShortDateString
     End Sub
     Private Sub ToolStripButton_Add_Click(sender As Object, e As EventArgs) Handles ToolStripButton_Add.Click
         EmergencyLightingControl_3_Deviations1.Add()
