@@ -56,7 +56,9 @@ Public Class SolarPV_Engineer_And_Test_Instruments
                     ' Reading through a stream closed straight away leaves the file unlocked,
                     ' unlike Image.FromFile.
                     Using fs As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        pbSignature.Image = Image.FromStream(fs)
+                        Using img As Image = Image.FromStream(fs)
+                            pbSignature.Image = New Bitmap(img)
+                        End Using
                     End Using
 
                     ' The path goes onto the certificate at once, as Save does not write it. It is
@@ -88,7 +90,9 @@ Public Class SolarPV_Engineer_And_Test_Instruments
                     End If
 
                     Using fs As New FileStream(_cert.Signature_ETS_File, FileMode.Open, FileAccess.Read)
-                        pbSignature.Image = Image.FromStream(fs)
+                        Using img As Image = Image.FromStream(fs)
+                            pbSignature.Image = New Bitmap(img)
+                        End Using
                     End Using
                 Else
                     MessageBox.Show("Saved signature image file was not found.")
