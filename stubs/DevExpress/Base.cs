@@ -76,12 +76,27 @@ namespace DevExpress.Utils
         public Color BackColor2 { get; set; }
         public Color BorderColor { get; set; }
         public bool IsFontSet => font != null;
+        FontStyle fontStyleDelta;
+        public FontStyle FontStyleDelta { get => fontStyleDelta; set { fontStyleDelta = value; Options.UseFont = true; OnChanged(); } }
+        static readonly Dictionary<Tuple<string, float, FontStyle>, Font> styledFonts = new Dictionary<Tuple<string, float, FontStyle>, Font>();
+        /// <summary>The font with FontStyleDelta added, one shared font a style.</summary>
+        public Font GetFont()
+        {
+            var f = Font;
+            if (fontStyleDelta == FontStyle.Regular || (f.Style & fontStyleDelta) == fontStyleDelta) return f;
+            var key = Tuple.Create(f.Name, f.Size, f.Style | fontStyleDelta);
+            lock (styledFonts)
+            {
+                if (!styledFonts.TryGetValue(key, out var s)) styledFonts[key] = s = new Font(f.FontFamily, f.Size, key.Item3, f.Unit);
+                return s;
+            }
+        }
         void OnChanged() => Changed?.Invoke(this, EventArgs.Empty);
 
         public void Assign(AppearanceObject other)
         {
             if (other == null) return;
-            font = other.font; foreColor = other.foreColor; backColor = other.backColor;
+            font = other.font; fontStyleDelta = other.fontStyleDelta; foreColor = other.foreColor; backColor = other.backColor;
             Options.UseFont = other.Options.UseFont; Options.UseForeColor = other.Options.UseForeColor; Options.UseBackColor = other.Options.UseBackColor;
             TextOptions.HAlignment = other.TextOptions.HAlignment; TextOptions.VAlignment = other.TextOptions.VAlignment;
             TextOptions.WordWrap = other.TextOptions.WordWrap; TextOptions.Trimming = other.TextOptions.Trimming;
@@ -90,7 +105,7 @@ namespace DevExpress.Utils
         public void DrawString(GraphicsCache cache, string text, Rectangle bounds, StringFormat format)
         {
             using (var b = new SolidBrush(foreColor.IsEmpty ? Color.Black : foreColor))
-                cache.Graphics.DrawString(text, Font, b, bounds, format ?? TextOptions.GetStringFormat());
+                cache.Graphics.DrawString(text, GetFont(), b, bounds, format ?? TextOptions.GetStringFormat());
         }
         public void DrawString(GraphicsCache cache, string text, Rectangle bounds) => DrawString(cache, text, bounds, null);
         public void FillRectangle(GraphicsCache cache, Rectangle bounds)

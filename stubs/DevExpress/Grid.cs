@@ -716,7 +716,7 @@ namespace DevExpress.XtraGrid.Views.Base
             ap.Font = e.CellStyle.Font; ap.ForeColor = e.CellStyle.ForeColor; ap.BackColor = e.CellStyle.BackColor;
             var args = new RowCellStyleEventArgs(e.RowIndex, c, ap, Grid.Rows[e.RowIndex].Cells[e.ColumnIndex].Value);
             RowCellStyle(this, args);
-            if (ap.Font != null) e.CellStyle.Font = ap.Font;
+            if (ap.Font != null) e.CellStyle.Font = ap.GetFont();
             if (!ap.ForeColor.IsEmpty) e.CellStyle.ForeColor = ap.ForeColor;
             if (!ap.BackColor.IsEmpty) { e.CellStyle.BackColor = ap.BackColor; e.CellStyle.SelectionBackColor = ControlPaint.Dark(ap.BackColor, 0.1f); }
         }
@@ -735,7 +735,7 @@ namespace DevExpress.XtraGrid.Views.Base
             var args = new RowCellCustomDrawEventArgs(new GraphicsCache(e.Graphics), e.CellBounds, ap, e.RowIndex, c, e.Value, text, new DevExpress.XtraGrid.Views.Grid.ViewInfo.GridCellInfo(e.CellBounds));
             CustomDrawCell(this, args);
             if (args.Handled) { e.Handled = true; return; }
-            if (ap.Options.UseFont) e.CellStyle.Font = ap.Font;
+            if (ap.Options.UseFont) e.CellStyle.Font = ap.GetFont();
             if (ap.Options.UseForeColor) e.CellStyle.ForeColor = ap.ForeColor;
             if (ap.Options.UseBackColor) e.CellStyle.BackColor = ap.BackColor;
             if (args.DisplayText != text)
