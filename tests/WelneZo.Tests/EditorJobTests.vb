@@ -125,6 +125,45 @@ Public Class EditorJobTests
         End Using
     End Sub
 
+    ''' <summary>The solar PV certificate prints the installation site's telephone and postcode in its section, the client's in theirs.</summary>
+    <Fact>
+    Public Sub SolarPVCertificatePrintsTheInstallationSitesTelephoneAndPostcode()
+        Using db As New TempDatabase
+            Dim uk As New UKForms With {._main = New FireAlarmDwellingReportTests.TestMain}
+            uk.GridControl1.DataSource = New List(Of CertificateBase)
+            Dim c As New Solar_PV_System_Verification_Certificate With {
+                .Telephone_Detail = "01632 960111", .Postcode_Detail = "AB1 2CD",
+                .Telephone_Installation = "01632 960222", .Postcode_Installation = "EF3 4GH"}
+            Dim frm As New CertificateForm
+            frm.Init(UKForms.GetCertificateControl(c), c, uk)
+
+            Dim text = PdfText(frm.getCertPdf())
+            For Each expected In {"01632 960111", "AB1 2CD", "01632 960222", "EF3 4GH"}
+                Assert.Contains(expected, text)
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>X given to a category in the condition report's schedule gives each of its items a Note, as X on one item does.</summary>
+    <Fact>
+    Public Sub CategorySetToXGivesItsItemsNotes()
+        Dim c = CType(UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2018, CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport, False), ElectricalInstallationConditionReport)
+        Using f As New Form, schedule As New ScheduleOfInspectionItemsCondition With {.Dock = DockStyle.Fill}
+            f.Controls.Add(schedule)
+            schedule.init(c.InspectrionItems, c, Nothing)
+            f.Show()
+            Dim view = CType(Member(schedule, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
+            Dim outcome = CType(Member(schedule, "OutcomeColumn"), DevExpress.XtraGrid.Columns.GridColumn)
+            Dim h = Enumerable.Range(0, view.RowCount).First(Function(i) CType(view.GetRow(i), InspectedItem).IsCategoryItem AndAlso
+                c.InspectrionItems.Any(Function(x) x.Category Is view.GetRow(i) AndAlso Not x.IsCategoryItem))
+            Dim category = CType(view.GetRow(h), InspectedItem)
+            Answering(Of Form)(Sub() view.SetRowCellValue(h, outcome, "X"), Nothing)
+            Dim items = c.InspectrionItems.Where(Function(x) x.Category Is category AndAlso Not x.IsCategoryItem).ToList()
+            Assert.NotEmpty(items)
+            Assert.All(items, Sub(x) Assert.Equal("Note", x.Observation.ClassificationCode))
+        End Using
+    End Sub
+
     Public Shared ReadOnly Property Certificates2026 As IEnumerable(Of Object())
         Get
             Return {New Object() {CInt(CertificateBase.EnumCertificateType.ElectricalInstallation)},
