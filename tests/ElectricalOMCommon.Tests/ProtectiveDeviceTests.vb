@@ -67,6 +67,19 @@ Public Class ProtectiveDeviceTests
     End Sub
 
     <Fact>
+    Public Sub RemovingADownstreamFamilysTableKeepsTheOtherFamilysTable()
+        ' One upstream device with discrimination tables against two downstream families.
+        Dim up As New DeviceFamelyXBinder(<F Id="UP"/>)
+        Dim mcbs As New DeviceFamelyXBinder(<F Id="MCB"/>), fuses As New DeviceFamelyXBinder(<F Id="FUSE"/>)
+        up.AddDiscriminationTable(mcbs, False, "D63")
+        up.AddDiscriminationTable(fuses, False, "D63")
+
+        up.RemoveDiscriminationTable(fuses, "D63")
+        Assert.Null(up.getDiscriminationTable(fuses, "D63"))
+        Assert.NotNull(up.getDiscriminationTable(mcbs, "D63"))
+    End Sub
+
+    <Fact>
     Public Sub SelectorOffersThePublishedDevicesAndWarnsBelowTheDesignCurrent()
         ProgramData.StartHost()
         ' The catalogue published into the data folder the way the device editor publishes it.
