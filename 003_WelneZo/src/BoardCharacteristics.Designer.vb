@@ -305,8 +305,8 @@ Partial Class BoardCharacteristics
         Me.TestedDate.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.TestedDate.Properties.DisplayFormat.FormatString = ""
         Me.TestedDate.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.TestedDate.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.TestedDate.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.TestedDate.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
         Me.TestedDate.Size = New System.Drawing.Size(137, 20)
         Me.TestedDate.TabIndex = 4

@@ -140,8 +140,8 @@ Partial Class CerficateAcceptanceGeneral
         Me.Designer_1_Date.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Delete)})
         Me.Designer_1_Date.Properties.DisplayFormat.FormatString = ""
         Me.Designer_1_Date.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.Designer_1_Date.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.Designer_1_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.Designer_1_Date.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.Designer_1_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.Designer_1_Date.Properties.Mask.UseMaskAsDisplayFormat = True
         Me.Designer_1_Date.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.Designer_1_Date.Size = New System.Drawing.Size(103, 20)

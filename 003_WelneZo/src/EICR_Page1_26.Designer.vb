@@ -877,8 +877,8 @@ Partial Class EICR_Page1_26
         Me.C_Date_Prev_Inspection.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.C_Date_Prev_Inspection.Properties.DisplayFormat.FormatString = ""
         Me.C_Date_Prev_Inspection.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.C_Date_Prev_Inspection.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.C_Date_Prev_Inspection.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.C_Date_Prev_Inspection.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.C_Date_Prev_Inspection.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.C_Date_Prev_Inspection.Properties.Mask.UseMaskAsDisplayFormat = True
         Me.C_Date_Prev_Inspection.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.C_Date_Prev_Inspection.Size = New System.Drawing.Size(163, 20)

@@ -220,8 +220,8 @@ Partial Class EmergencyLightingControl_4_Large_Page4
         Me.Review_Date.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.Review_Date.Properties.DisplayFormat.FormatString = ""
         Me.Review_Date.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.Review_Date.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.Review_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.Review_Date.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.Review_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.Review_Date.Properties.Mask.UseMaskAsDisplayFormat = True
         Me.Review_Date.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.Review_Date.Size = New System.Drawing.Size(120, 20)
@@ -308,8 +308,8 @@ Partial Class EmergencyLightingControl_4_Large_Page4
         Me.Designer_1_Date.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.Designer_1_Date.Properties.DisplayFormat.FormatString = ""
         Me.Designer_1_Date.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.Designer_1_Date.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.Designer_1_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.Designer_1_Date.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.Designer_1_Date.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.Designer_1_Date.Properties.Mask.UseMaskAsDisplayFormat = True
         Me.Designer_1_Date.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.Designer_1_Date.Size = New System.Drawing.Size(120, 20)

@@ -141,8 +141,8 @@ Partial Class FireAlarmControl_9_Extinguishers
         Me.DateEdit_Inspector.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.DateEdit_Inspector.Properties.DisplayFormat.FormatString = ""
         Me.DateEdit_Inspector.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.DateEdit_Inspector.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.DateEdit_Inspector.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.[Custom]
+        Me.DateEdit_Inspector.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.DateEdit_Inspector.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.DateEdit_Inspector.Properties.Mask.UseMaskAsDisplayFormat = True
         Me.DateEdit_Inspector.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.DateEdit_Inspector.Size = New System.Drawing.Size(103, 20)

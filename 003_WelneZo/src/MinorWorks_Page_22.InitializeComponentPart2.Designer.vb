@@ -225,8 +225,8 @@ Partial Class MinorWorks_Page_22
         Me.DateCompleted.Properties.CalendarTimeProperties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.DateCompleted.Properties.DisplayFormat.FormatString = ""
         Me.DateCompleted.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.DateCompleted.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.DateCompleted.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.DateCompleted.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.DateCompleted.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.DateCompleted.Properties.Mask.UseMaskAsDisplayFormat = True
         Me.DateCompleted.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.HideTextEditor
         Me.DateCompleted.Size = New System.Drawing.Size(147, 20)

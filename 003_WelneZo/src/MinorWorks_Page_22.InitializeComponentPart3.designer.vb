@@ -187,8 +187,8 @@ Partial Class MinorWorks_Page_22
 
         Me.TestedDate.Properties.DisplayFormat.FormatString = ""
         Me.TestedDate.Properties.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
-        Me.TestedDate.Properties.EditFormat.FormatString = "@""dd\/MM\/yyyy"""
-        Me.TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.Custom
+        Me.TestedDate.Properties.EditFormat.FormatString = "dd/MM/yyyy"
+        Me.TestedDate.Properties.EditFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.TestedDate.Properties.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         Me.TestedDate.Size = New Size(137, 22)
         Me.TestedDate.TabIndex = 71
