@@ -98,9 +98,9 @@ Public Class TestInstrumentDeviceEdit
 
     Private Sub CalibrationExpirationDateTextEdit_EditValueChanged(sender As Object, e As EventArgs) Handles CalibrationExpirationDateTextEdit.EditValueChanged
         Try
-            ' Only text in dd/MM/yyyy parses; any other short-date format throws, and the colours
-            ' are then left as they were.
-            Dim Dt As Date = DateTime.ParseExact(CalibrationExpirationDateTextEdit.Text, "dd/MM/yyyy", Globalization.DateTimeFormatInfo.InvariantInfo)
+            ' The text is written in the current culture's short date form; other text throws, and
+            ' the colours are then left as they were.
+            Dim Dt As Date = DateTime.ParseExact(CalibrationExpirationDateTextEdit.Text, Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern, Globalization.CultureInfo.CurrentCulture)
             ' An expiry falling today already counts as overdue and shows red.
             If Dt <= Today Then
                 CalibrationExpirationDateTextEdit.ForeColor = Color.White
