@@ -50,4 +50,14 @@ Public Class ArcCalcTests
         Assert.Equal(expected * 4, calc.Incident_Energy(), 6)
     End Sub
 
+    <Fact>
+    Public Sub GloveClassFollowsTheSystemVoltageInKilovolts()
+        Dim calc = NewCalc()
+        Assert.Equal("00", calc.getMinGloveClass())
+        calc.V = 11
+        Assert.Equal("1", calc.getMinGloveClass())
+        calc.V = 33
+        Assert.Equal("3", calc.getMinGloveClass())
+    End Sub
+
 End Class

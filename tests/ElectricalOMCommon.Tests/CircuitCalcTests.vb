@@ -58,4 +58,14 @@ Public Class CircuitCalcTests
         Assert.Equal(0.94 * 0.8 * 0.85 * 0.9, calcCorrectionFactor(Nothing, 0.94, 0.8, 1, 0.85, 23), 9)
     End Sub
 
+    <Fact>
+    Public Sub EvChargersOfSixUnitsTakeTheTableC1Diversity()
+        ' Six units with a 32 A charger each on one phase: column 4 of Table C1, factor 0.9.
+        Dim items = Enumerable.Range(1, 6).Select(Function(u) New ASNZS_MaxDemand.ASNZSDemandItem With {
+            .Kind = ASNZS_MaxDemand.EnumASNZSLoadKind.EVCharger, .Unit = "U" & u, .PhaseAmps = {32.0, 0, 0}})
+        Dim result = ASNZS_MaxDemand.getASNZSMaximumDemand(items, ASNZS_MaxDemand.EnumASNZSDemandTable.Domestic)
+
+        Assert.Equal(0.9 * 6 * 32, result.Lines.Single(Function(l) l.Group = "C1 (j)(iv)").Amps, 6)
+    End Sub
+
 End Class
