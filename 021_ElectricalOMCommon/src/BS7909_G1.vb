@@ -132,7 +132,9 @@ Public Class BS7909_G1
                 ' This returns Nothing when the signature is turned off, the file is missing, or
                 ' loading the image throws.
                 If BS7909_G1_Sign_Use AndAlso IO.File.Exists(BS7909_G1_Sign_File) Then
-                    Return Functions.ImageToByte(New Drawing.Bitmap(BS7909_G1_Sign_File), Nothing)
+                    Using bmp As New Drawing.Bitmap(BS7909_G1_Sign_File)
+                        Return Functions.ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
