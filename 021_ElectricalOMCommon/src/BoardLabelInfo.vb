@@ -32,11 +32,11 @@ Public Class BoardLabelInfo
     End Function
     Public Sub SaveAsDefault()
         Try
-            Dim stream As FileStream = File.Create(getFile())
-            Dim fmt As New BinaryFormatter
+            Using stream As FileStream = File.Create(getFile())
+                Dim fmt As New BinaryFormatter
 
-            fmt.Serialize(stream, Me)
-            stream.Close()
+                fmt.Serialize(stream, Me)
+            End Using
         Catch ex As Exception
 
         End Try
