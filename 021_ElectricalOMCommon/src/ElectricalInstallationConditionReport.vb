@@ -475,7 +475,9 @@ Public Class ElectricalInstallationConditionReport
             ' or one that is locked, is swallowed, and no signature is printed.
             Try
                 If P2_G_InspectionSignatureUse AndAlso IO.File.Exists(P2_G_InspectionSignatureFile) Then
-                    Return Functions.ImageToByte(New Bitmap(P2_G_InspectionSignatureFile), Nothing)
+                    Using bmp As New Bitmap(P2_G_InspectionSignatureFile)
+                        Return Functions.ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
             End Try
@@ -547,7 +549,9 @@ Public Class ElectricalInstallationConditionReport
             ' the file decide the result. Read failures are swallowed and return Nothing.
             Try
                 If P2_G_ConfirmedSignatureUse AndAlso File.Exists(P2_G_ConfirmedSignatureFile) Then
-                    Return Functions.ImageToByte(New Bitmap(P2_G_ConfirmedSignatureFile), Nothing)
+                    Using bmp As New Bitmap(P2_G_ConfirmedSignatureFile)
+                        Return Functions.ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
             End Try

@@ -51,7 +51,9 @@ Imports System.Drawing
 
             Try
                 If DeclarationSignatureUse AndAlso File.Exists(DeclarationSignatureFile) Then
-                    Return ImageToByte(New Bitmap(DeclarationSignatureFile), Nothing)
+                    Using bmp As New Bitmap(DeclarationSignatureFile)
+                        Return ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 

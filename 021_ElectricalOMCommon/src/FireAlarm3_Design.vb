@@ -288,7 +288,9 @@ Public Class FireAlarm4_DeviceList
         Get
             Try
                 If (Contractor_SignatureUse AndAlso IO.File.Exists(Contractor_SignatureFile)) Then
-                    Return Functions.ImageToByte(New System.Drawing.Bitmap(Contractor_SignatureFile))
+                    Using bmp As New System.Drawing.Bitmap(Contractor_SignatureFile)
+                        Return Functions.ImageToByte(bmp)
+                    End Using
                 End If
             Catch ex As Exception
 

@@ -271,7 +271,9 @@ Public Class FireAlarm9_Extinguishers
                 ' File.Exists is False for Nothing or empty paths, so no separate path check is
                 ' needed.
                 If Contractor_SignatureUse AndAlso IO.File.Exists(Contractor_SignatureFile) Then
-                    Return ImageToByte(New Bitmap(Contractor_SignatureFile), Nothing)
+                    Using bmp As New Bitmap(Contractor_SignatureFile)
+                        Return ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 

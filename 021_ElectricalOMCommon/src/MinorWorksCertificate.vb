@@ -186,7 +186,9 @@ Imports System.Reflection
                 Try
                     Dim filePath As String = getRelativeFilePath(Inspection_SignatureFile)
                     If Inspection_SignatureUse = True AndAlso IO.File.Exists(filePath) Then
-                        Return Functions.ImageToByte(New System.Drawing.Bitmap(filePath), Nothing)
+                        Using bmp As New System.Drawing.Bitmap(filePath)
+                            Return Functions.ImageToByte(bmp, Nothing)
+                        End Using
                     End If
                 Catch ex As Exception
 
@@ -235,7 +237,9 @@ Imports System.Reflection
                 ' The stored path is used as it is, without getRelativeFilePath. A failure gives
                 ' Nothing, as with the inspector signature.
                 If Review_SignatureUse = True AndAlso IO.File.Exists(Review_SignatureFile) Then
-                    Return Functions.ImageToByte(New System.Drawing.Bitmap(Review_SignatureFile), Nothing)
+                    Using bmp As New System.Drawing.Bitmap(Review_SignatureFile)
+                        Return Functions.ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 

@@ -24,7 +24,9 @@ Public Class Signature
         Get
             Try
                 If Sign_use AndAlso IO.File.Exists(Sign_File) Then
-                    Return Functions.ImageToByte(New Bitmap(Sign_File), Nothing)
+                    Using bmp As New Bitmap(Sign_File)
+                        Return Functions.ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
                 'No sign file

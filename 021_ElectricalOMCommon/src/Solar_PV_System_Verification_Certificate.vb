@@ -484,7 +484,9 @@ Public Class Solar_PV_System_Verification_Certificate
                 ' The existence check runs on the path returned by the Sign_File getter, which
                 ' resolves through getRelativeFilePath, and not on the raw stored value.
                 If P1_Inspection_1_Sign_use AndAlso System.IO.File.Exists(P1_Inspection_1_Sign_File) Then
-                    Return ImageToByte(New Bitmap(P1_Inspection_1_Sign_File), Nothing)
+                    Using bmp As New Bitmap(P1_Inspection_1_Sign_File)
+                        Return ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
@@ -549,7 +551,9 @@ Public Class Solar_PV_System_Verification_Certificate
         Get
             Try
                 If P1_Inspection_2_Sign_use AndAlso System.IO.File.Exists(P1_Inspection_2_Sign_File) Then
-                    Return ImageToByte(New Bitmap(P1_Inspection_2_Sign_File), Nothing)
+                    Using bmp As New Bitmap(P1_Inspection_2_Sign_File)
+                        Return ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
@@ -658,7 +662,9 @@ Public Class Solar_PV_System_Verification_Certificate
         Get
             Try
                 If Signature_ETS_use AndAlso System.IO.File.Exists(Signature_ETS_File) Then
-                    Return ImageToByte(New Bitmap(Signature_ETS_File), Nothing)
+                    Using bmp As New Bitmap(Signature_ETS_File)
+                        Return ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
@@ -1042,7 +1048,9 @@ Public Class Solar_PV_System_Verification_Certificate
         Get
             Try
                 If Signature_Commissioning_use AndAlso System.IO.File.Exists(Signature_Commissioning_File) Then
-                    Return ImageToByte(New Bitmap(Signature_Commissioning_File), Nothing)
+                    Using bmp As New Bitmap(Signature_Commissioning_File)
+                        Return ImageToByte(bmp, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
