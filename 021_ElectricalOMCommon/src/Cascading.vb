@@ -124,9 +124,12 @@ Public Class Cascading
 	Public Shared Function GetReinforcedCapacity(UpID As DeviceIn, downID As DeviceIn) As Double
 		If Not UpID.CanHaveCascading OrElse Not downID.CanHaveCascading OrElse Not (UpID.Rating > downID.Rating) Then
 			Return -1
-		ElseIf GlobalData.CascadingsFound.ContainsKey(UpID.Id) AndAlso GlobalData.CascadingsFound(UpID.Id).ContainsKey(downID.Id) Then
-			Return GlobalData.CascadingsFound(UpID.Id).Item(downID.Id)
 		Else
+			SyncLock GlobalData.CascadingsFound
+				If GlobalData.CascadingsFound.ContainsKey(UpID.Id) AndAlso GlobalData.CascadingsFound(UpID.Id).ContainsKey(downID.Id) Then
+					Return GlobalData.CascadingsFound(UpID.Id).Item(downID.Id)
+				End If
+			End SyncLock
 			' Both devices need the same manufacturer. Rows are keyed by family, so every device
 			' of a family shares one.
 			If UpID.DeviceFamelyParent.DeviceType.ManufactureKey = downID.DeviceFamelyParent.DeviceType.ManufactureKey AndAlso ElectricalOMCommon.GlobalData.Cascadings.ContainsKey(UpID.DeviceFamelyParent.DeviceType.ManufactureKey) Then
