@@ -277,7 +277,7 @@ Public Class DeviceInXBinder
     Public Property MCBCurveType As String
         Get
             If (Me.x.Parent.Parent.Attribute("MCBCurveType") Is Nothing) Then
-                Return False
+                Return ""
             End If
             Return Me.x.Parent.Parent.Attribute("MCBCurveType").Value
         End Get
@@ -307,7 +307,7 @@ Public Class DeviceInXBinder
     Public Property RCDType As String
         Get
             If (Me.x.Parent.Parent.Attribute("RCDType") Is Nothing) Then
-                Return False
+                Return ""
             End If
             Return Me.x.Parent.Parent.Attribute("RCDType").Value
         End Get
@@ -836,7 +836,7 @@ found:
                 Dim cef = New DeviceIn.DeviceSettingContainer(csettingsef, ctParamName, Dev, 0, True)
 
                 digitlasettingsList.Add(cef)
-                c.version = Dev.version
+                cef.version = Dev.version
                 For i = 1 To Dev.DeviceFamelyParent.DigitalRelayEFCurveNum
 
                     Dim settingsef = New List(Of DeviceIn.DeviceSetting)
