@@ -395,7 +395,6 @@ Partial Public Class DevicesSequence
     End Sub
 
     Public Sub refreshStudyElement()
-        Dim voltStep As Object
         Dim node As ElectricalOMCommon.Tree.TreeNode
         Dim fault, firstMax As Double
         ' Built once per _setup_study, which resets dic_faults to Nothing. Each row index gets the
@@ -464,8 +463,8 @@ Partial Public Class DevicesSequence
                                 baseFault = deviceFault
                             End If
                             Dim eacCurve As TimeAmparesCurve = TimeAmparesCurve.TimeAmparesCurveFromDeviceInForDeviceSequence(sup.EACProtectionDeviceIn, sup.EACdeviceSettings, sup._TransformerDC, sup.ParallelProtection, 1, sup, UseBreakingTime)
-                            Dim eacMin As Double = Electrical2OMeditionPDFunctions.getTimeAtFaultByCurve(sup.EACProtectionDeviceIn, deviceFault, 1, eacCurve, sup.EACdeviceSettings, False, True, voltStep, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.SequenceMin, GlobalData.EnumCurvePurpose.None)
-                            Dim eacMax As Double = Electrical2OMeditionPDFunctions.getTimeAtFaultByCurve(sup.EACProtectionDeviceIn, deviceFault, 1, eacCurve, sup.EACdeviceSettings, False, True, voltStep, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.SequenceMax, GlobalData.EnumCurvePurpose.None)
+                            Dim eacMin As Double = Electrical2OMeditionPDFunctions.getTimeAtFaultByCurve(sup.EACProtectionDeviceIn, deviceFault, 1, eacCurve, sup.EACdeviceSettings, False, True, vStep, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.SequenceMin, GlobalData.EnumCurvePurpose.None)
+                            Dim eacMax As Double = Electrical2OMeditionPDFunctions.getTimeAtFaultByCurve(sup.EACProtectionDeviceIn, deviceFault, 1, eacCurve, sup.EACdeviceSettings, False, True, vStep, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.SequenceMax, GlobalData.EnumCurvePurpose.None)
                             ' firstMax holds the maximum time of the first row added, and each
                             ' row's margin is its own minimum minus that, e.g. 0.35 - 0.02 = 0.33
                             ' s. SetNoTripRows redoes these margins when the first row does not
@@ -484,6 +483,7 @@ Partial Public Class DevicesSequence
                         If sup.UseHVProtection Then
                             If ComboBox1.SelectedIndex = 3 AndAlso dic_faults.ContainsKey(DataGridView1.Rows.Count) Then
                                 deviceFault = dic_faults(DataGridView1.Rows.Count)
+                                baseFault = deviceFault
                             End If
                             Dim hvCurve As TimeAmparesCurve = TimeAmparesCurve.TimeAmparesCurveFromDeviceInForDeviceSequence(sup.HVProtectionDeviceIn, sup.HVdeviceSettings, 0, sup.HVParallelProtection, sup.GetHVtoLVVoltageMultipier, sup, UseBreakingTime)
                             Dim hvMin As Double = Electrical2OMeditionPDFunctions.getTimeAtFaultByCurve(sup.HVProtectionDeviceIn, deviceFault, 1, hvCurve, sup.HVdeviceSettings, False, True, vStep, Electrical2OMeditionPDFunctions.TimeAtFaultByCurveStudyType.SequenceMin, GlobalData.EnumCurvePurpose.None)
@@ -667,7 +667,7 @@ Partial Public Class DevicesSequence
                           Dim yMax As Double = CDbl(y.Cells(6).Value)
                           If xMax < yMin Then
                               Return -1
-                          ElseIf yMin < xMax Then
+                          ElseIf yMax < xMin Then
                               Return 1
                           Else
                               Return 0
