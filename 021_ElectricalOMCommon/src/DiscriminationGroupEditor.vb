@@ -122,6 +122,7 @@ Public Class DiscriminationGroupEditor
             ' The "In_" name is what ButtonAddColumn_Click checks to reject a duplicate setting.
             dg.Columns.Add("In_" & d, d)
         Next
+        If dg.Columns.Count = 0 Then Exit Sub
         For Each d As Double In commonDownRatings
             Dim row = New Object(dg.Columns.Count) {}
             For c As Integer = 0 To dg.Columns.Count - 1
