@@ -41,7 +41,7 @@ Public Class DiscriminationTable
 
         For Each devIn In devfUpStream.DeviceInXBinders
 
-            dg.Columns.Add("In_" & devIn.Id, CStr(devIn.Rating))
+            dg.Columns.Add("In_" & CStr(devIn.Rating), CStr(devIn.Rating))
             _RatingsUpstream.Add(devIn.Rating)
 
         Next
