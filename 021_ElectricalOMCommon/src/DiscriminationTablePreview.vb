@@ -431,8 +431,8 @@ Public Class DiscriminationTablePreview
             Next
         Else
 
-            ' Indexes Tables by the upstream family without a ContainsKey check, so that family
-            ' must already have an entry.
+            ' An upstream family with no entry in Tables leaves the grid empty.
+            If Not tabs.ContainsKey(Device_Up.DeviceFamelyKey) Then Exit Sub
             If Not tabs(Device_Up.DeviceFamelyKey).ContainsKey(fam_down) Then
                 If Not tabs(Device_Up.DeviceFamelyKey).ContainsKey(Device_Up.Id & "_" & fam_down) Then
                     Exit Sub
