@@ -21,10 +21,11 @@ Imports DevExpress.XtraRichEdit
         Return new_obj
     End Function
     Public Function ToPdf() As Byte()
-        Dim rich_text As New RichEditControl
-        rich_text.RtfText = Me.Content
         Dim _filepdf = Directories.Dir.Reporting.ToString & Functions.getGUID(False) & ".pdf"
-        rich_text.ExportToPdf(_filepdf)
+        Using rich_text As New RichEditControl
+            rich_text.RtfText = Me.Content
+            rich_text.ExportToPdf(_filepdf)
+        End Using
         ' Bytes are read into memory before the temporary file is deleted, so the result never
         ' depends on the file surviving.
         Dim bytes = System.IO.File.ReadAllBytes(_filepdf)
