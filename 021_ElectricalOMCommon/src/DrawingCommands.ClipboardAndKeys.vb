@@ -50,7 +50,7 @@ Partial Public Class DrawingCommands
         ' The plan unit factor is captured at copy time, so a plan paste can be related to the
         ' units the figures were copied in.
         If _DrawingCommands.ModuleParent = DrawingCommands.ModuleParentEnum.Plan Then DrawingCommands.CopyPlanUnitFactor = CustomVDFObjects.Plan.PlanUnits.Factor(_DrawingCommands.ActiveDoc)
-        If isCut Then
+        If isCut AndAlso Not selection Is Nothing Then
             ' The deletions are wrapped in a single undo group, so one undo restores every cut
             ' figure; PushEnable and PopEnable stay paired around it.
             _DrawingCommands.ActiveDoc.UndoHistory.PushEnable(True)
