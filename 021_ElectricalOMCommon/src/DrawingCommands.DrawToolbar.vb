@@ -86,9 +86,9 @@ Partial Public Class DrawingCommands
             Catch ex As Exception
             End Try
         End If
-        ' A Commands.txt in the data directory always wins over the one beside the executable,
-        ' whichever module wrote it.
-        If System.IO.File.Exists(Functions.DataDirectory() & "Commands.txt") Then
+        ' In Schematics, a Commands.txt in the data directory wins over the one beside the
+        ' executable. Other modules always load the one beside the executable.
+        If _ModuleParent = ModuleParentEnum.Schematics AndAlso System.IO.File.Exists(Functions.DataDirectory() & "Commands.txt") Then
             CommandLine.LoadCommands(Functions.DataDirectory(), "Commands.txt")
         Else
             CommandLine.LoadCommands(appPath, "Commands.txt")
@@ -97,10 +97,12 @@ Partial Public Class DrawingCommands
         ' Both branches attach the same grid filter handler. The modules differ only in which
         ' buttons they show.
         If ModuleParent = ModuleParentEnum.Plan Then
+            RemoveHandler Grid.FilterVisibilityProperty, AddressOf grid_ReadOnlyGeneral
             AddHandler Grid.FilterVisibilityProperty, AddressOf grid_ReadOnlyGeneral
             ToolStripButtonXrefSettings.Visible = True
         Else
             ToolStripButtonDisableSnapOnLockLayers.Visible = False
+            RemoveHandler Grid.FilterVisibilityProperty, AddressOf grid_ReadOnlyGeneral
             AddHandler Grid.FilterVisibilityProperty, AddressOf grid_ReadOnlyGeneral
         End If
 
