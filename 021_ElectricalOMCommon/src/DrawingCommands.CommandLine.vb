@@ -51,18 +51,19 @@ Partial Public Class DrawingCommands
                 ' dialog is cancelled, nothing is inserted and the name falls through to the
                 ' later checks.
                 If (ActiveDoc.CommandAction.CmdMove(selection, selection.GetBoundingBox.Min, "USER")) Then
-                    Dim tEditor As New TextEditor
-                    txt.TextString = ""
-                    tEditor.InsetAction = True
-                    tEditor.ToolStripButton1.Text = "Insert"
-                    tEditor.TextEntity = txt
-                    If (tEditor.ShowDialog(Me) = DialogResult.OK) Then
-                        ' The insertion point is cloned so the new text does not share the
-                        ' point object of the temporary text.
-                        success = ActiveDoc.CommandAction.CmdMText(txt.TextString, txt.Rotation, txt.InsertionPoint.Clone, txt.Height, 0, 0)
-                        SetOnActionGeneralPlan()
-                        Exit Sub
-                    End If
+                    Using tEditor As New TextEditor
+                        txt.TextString = ""
+                        tEditor.InsetAction = True
+                        tEditor.ToolStripButton1.Text = "Insert"
+                        tEditor.TextEntity = txt
+                        If (tEditor.ShowDialog(Me) = DialogResult.OK) Then
+                            ' The insertion point is cloned so the new text does not share the
+                            ' point object of the temporary text.
+                            success = ActiveDoc.CommandAction.CmdMText(txt.TextString, txt.Rotation, txt.InsertionPoint.Clone, txt.Height, 0, 0)
+                            SetOnActionGeneralPlan()
+                            Exit Sub
+                        End If
+                    End Using
                 End If
 
             End If
@@ -600,6 +601,9 @@ Partial Public Class DrawingCommands
                         pl.HatchProperties = New vdObjects.vdHatchProperties(VdConstFill.VdFillModeSolid)
                         If dlg.finalSelected IsNot Nothing Then
                             pl.HatchProperties.HatchPattern = ActiveDoc.HatchPatterns.FindName(dlg.finalSelected.Name)
+                            If Not String.Equals(dlg.finalSelected.Name, "SOLID", StringComparison.OrdinalIgnoreCase) Then
+                                pl.HatchProperties.FillMode = VdConstFill.VdFillModePattern
+                            End If
                         End If
                         ' Hatch scale is 0.05 drawing units, multiplied by the plan factor in
                         ' plans. A factor of 1000 gives 50.
