@@ -108,10 +108,10 @@ Partial Public Class DrawingCommands
             ' The insert's own point is flattened first, then each entity of its block,
             ' recursively through nested inserts.
             insert.InsertionPoint.z = 0
-            insert.Update()
             For Each ent As vdFigure In insert.Block.Entities
                 Call FlattenFigure(ent)
             Next
+            insert.Update()
         End If
     End Sub
 
@@ -373,9 +373,10 @@ Partial Public Class DrawingCommands
         openFile.Multiselect = True
         Dim result As DialogResult = openFile.ShowDialog
         If result = Windows.Forms.DialogResult.OK Then
-            ' With several files selected, FileName holds only the first, so only that one is
-            ' inserted.
-            InsertDwgDxf(openFile.FileName, 1.0)
+            ' With several files selected, each one is inserted in turn.
+            For Each fileName As String In openFile.FileNames
+                InsertDwgDxf(fileName, 1.0)
+            Next
         End If
     End Sub
 
@@ -428,12 +429,12 @@ Partial Public Class DrawingCommands
             ActiveDoc.Model.Entities.AddItem(sd)
 
             ' When the stored path differs from the chosen file but names the same file, the
-            ' file's folder is appended to the support path. The Contains check avoids adding it
+            ' file's folder is appended to the support path. The entry check avoids adding it
             ' twice.
             If Not String.Compare(file, bl.ExternalReferencePath, True) = 0 _
                 AndAlso Path.GetFileName(file).ToLower = Path.GetFileName(bl.ExternalReferencePath).ToLower Then
                 Dim dirPath As String = Path.GetDirectoryName(file)
-                If Not ActiveDoc.SupportPath.Contains(dirPath) Then
+                If Array.IndexOf(ActiveDoc.SupportPath.Split(";"c), dirPath) < 0 Then
                     ActiveDoc.SupportPath &= ";" & dirPath
                 End If
             End If
