@@ -31,6 +31,7 @@ Partial Public Class DrawingCommands
             ' The new reference is placed at the top-right corner of the existing drawing, so it
             ' lands beside the current content instead of on top of it.
             If ActiveDoc.CommandAction.CmdXref("A", file, bnds, New Double() {scale, scale, 1}, 0.0, 1) Then
+                ' ToBack 1 has CmdXref move the new insert to the back, index 0.
                 Dim xr As vdInsert = ActiveDoc.Model.Entities(0)
                 xBase = xr
 
@@ -198,13 +199,22 @@ Partial Public Class DrawingCommands
     ''' them.
     ''' </summary>
     Private Sub AddInnerEntitiesToDoc(i As vdInsert)
+        AddInnerEntitiesToDoc(i, New List(Of Matrix)())
+    End Sub
+
+    Private Sub AddInnerEntitiesToDoc(i As vdInsert, outer As List(Of Matrix))
         If i.Layer.Frozen OrElse i.Layer.On = False OrElse i.Deleted Then Exit Sub
         For Each f As vdFigure In i.Block.Entities
             If TypeOf f Is vdInsert Then
-                AddInnerEntitiesToDoc(f)
+                Dim chain As New List(Of Matrix) From {i.ECSMatrix}
+                chain.AddRange(outer)
+                AddInnerEntitiesToDoc(f, chain)
             Else
                 Dim cf As vdFigure = f.Clone(Nothing)
                 cf.Transformby(i.ECSMatrix)
+                For Each m As Matrix In outer
+                    cf.Transformby(m)
+                Next
 
                 cf.SetUnRegisterDocument(ActiveDoc)
                 cf.setDocumentDefaults()
