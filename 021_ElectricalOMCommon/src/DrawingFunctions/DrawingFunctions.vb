@@ -163,9 +163,14 @@ Public Module DrawingFunctions
                 Dim AddedImageDef As MiviTro.Professional.vdPrimaries.vdImageDef
                 AddedImageDef = New MiviTro.Professional.vdPrimaries.vdImageDef(_block.Document, "Logo")
                 AddedImageDef.FileName = ProjectInfo.LogoDir
+                _block.Document.Images.Add(AddedImageDef)
+                AddedImageDef.Update()
                 Dim AddedInsert = New MiviTro.Professional.vdFigures.vdInsert(_block.Document)
                 Dim AddedImage As New MiviTro.Professional.vdFigures.vdImage(_block.Document, AddedImageDef, New MiviTro.Geometry.gPoint, 1, 0.0)
+                AddedImage.Update()
                 AddedbButtonBlock.Entities.Add(AddedImage)
+                _block.Document.Blocks.AddItem(AddedbButtonBlock)
+                AddedbButtonBlock.Update()
 
                 Dim lockBlock As MiviTro.Professional.vdPrimaries.vdBlock
 
@@ -592,7 +597,7 @@ Public Module DrawingFunctions
                     Else
                         FixFrameText(t, Details, 70, IsFrame)
                     End If
-                ElseIf t.TextString = "PROJECT_NAME_LABEL" Then
+                ElseIf txName = "PROJECT_NAME_LABEL" Then
                     If lang = "_en" Then
                         t.TextString = "Project description:"
                     Else
@@ -704,7 +709,7 @@ Public Module DrawingFunctions
                     Else
                         FixFrameText(t, Details, 70, IsFrame)
                     End If
-                ElseIf t.TextString = "PROJECT_NAME_LABEL" Then
+                ElseIf txName = "PROJECT_NAME_LABEL" Then
                     If lang = "_en" Then
                         t.TextString = "Project description:"
                     Else
