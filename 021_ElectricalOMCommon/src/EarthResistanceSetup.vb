@@ -130,9 +130,7 @@ Public Class EarthResistanceSetup
 
     Public Sub ClearEarthResistances()
         If _EarthResistanceList Is Nothing Then Exit Sub
-        If _EarthResistanceList.Count = 0 Then
-            _EarthResistanceList = Nothing
-        End If
+        _EarthResistanceList = Nothing
     End Sub
 
 #End Region
