@@ -412,10 +412,10 @@ Partial Public Module Electrical2OMeditionFunctions
             End If
         End If
 
-        ' With PhaseType 0 and a changed neutral, one conductor is taken off k03. Where k03 was 1
-        ' (the multicore branches), this leaves 0.
+        ' With PhaseType 0 and a changed neutral, one single-core cable is taken off k03. A
+        ' multicore cable keeps its count, as its symbolization keeps the neutral core.
         If PhaseType = 0 Then
-            If UseChangedNeutral Then
+            If UseChangedNeutral AndAlso cable_core = 0 Then
                 k03 = k03 - 1
             End If
         End If
