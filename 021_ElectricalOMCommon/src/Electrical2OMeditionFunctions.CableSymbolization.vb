@@ -1,6 +1,7 @@
 #Region "Imports"
 
 Imports ElectricalOMCommon.Tree.TreeNode
+Imports System.Text.RegularExpressions
 
 #End Region
 
@@ -1623,10 +1624,15 @@ Partial Public Module Electrical2OMeditionFunctions
         End If
         ' This runs for every path that reaches the end, including busbar and the special codes,
         ' but not the HasArmourN return. "mm²" is removed first. Then the s1 text, the s2 text,
-        ' and sN followed by "N" are each replaced with the label from mm2toAWG. Sizes are matched
-        ' as plain text, so they must print here exactly as they appear in the symbolization.
+        ' and sN followed by "N" are replaced in one pass with the labels from mm2toAWG, each only
+        ' where it stands as a whole size, so no label or core count is rewritten. Sizes must
+        ' print here exactly as they appear in the symbolization.
         If element._StandardForCable = "NEC US" Then
-            element._CableSymbolization = element._CableSymbolization.Replace("mm²", "").Replace(element.s1, mm2toAWG(element.s1, True, False, True)).Replace(element.s2, mm2toAWG(element.s2, True, False, True)).Replace(element.sN & "N", mm2toAWG(element.sN, True, False, True) & " N")
+            Dim awgS1 As String = mm2toAWG(element.s1, True, False, True)
+            Dim awgS2 As String = mm2toAWG(element.s2, True, False, True)
+            Dim awgSN As String = mm2toAWG(element.sN, True, False, True) & " N"
+            Dim sizePattern As String = "(?<![\d.,A-Za-wyz])(?:(?<n>" & Regex.Escape(element.sN & "N") & ")|(?<a>" & Regex.Escape(element.s1 & "") & ")|(?<b>" & Regex.Escape(element.s2 & "") & "))(?![\d.,A-Za-z])"
+            element._CableSymbolization = Regex.Replace(element._CableSymbolization.Replace("mm²", ""), sizePattern, Function(m As Match) If(m.Groups("n").Success, awgSN, If(m.Groups("a").Success, awgS1, awgS2)))
         End If
 
     End Sub
