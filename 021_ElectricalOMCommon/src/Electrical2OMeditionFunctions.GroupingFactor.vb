@@ -64,8 +64,8 @@ Partial Public Module Electrical2OMeditionFunctions
                 OrElse (InstallMethod = 1 AndAlso Not Setting_CheckBox2 AndAlso Not Setting_CheckBox3) Then
                 ' Method 1 takes this table only when both checkboxes are cleared. With either
                 ' checkbox set it goes to one of the two method 1 tables further down. Up to 10
-                ' circuits every count has an entry; above 10 the table lists only the even counts
-                ' from 12 to 20.
+                ' circuits every count has an entry; above 10 a count takes the value of the next
+                ' listed even count from 12 to 20, and above 20 the 20-circuit value.
                 If Groups = 2 Then
                     Cg = 0.8
                 ElseIf Groups = 3 Then
@@ -84,15 +84,17 @@ Partial Public Module Electrical2OMeditionFunctions
                     Cg = 0.5
                 ElseIf Groups = 10 Then
                     Cg = 0.48
-                ElseIf Groups = 12 Then
+                ElseIf Groups <= 12 Then
                     Cg = 0.45
-                ElseIf Groups = 14 Then
+                ElseIf Groups <= 14 Then
                     Cg = 0.43
-                ElseIf Groups = 16 Then
+                ElseIf Groups <= 16 Then
                     Cg = 0.41
-                ElseIf Groups = 18 Then
+                ElseIf Groups <= 18 Then
                     Cg = 0.39
-                ElseIf Groups = 20 Then
+                ElseIf Groups <= 20 Then
+                    Cg = 0.38
+                Else
                     Cg = 0.38
 
                 End If
@@ -111,7 +113,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     Cg = 0.79
                 ElseIf Groups = 6 Then
                     Cg = 0.78
-                ElseIf Groups = 6 Then
+                ElseIf Groups = 7 Then
                     Cg = 0.78
                 ElseIf Groups = 8 Then
                     Cg = 0.78
