@@ -767,9 +767,9 @@ SOCN:
     ''' the section s1 in mm².
     ''' </summary>
     Public Function getCcForITRaMax(cable As Integer, s1 As Double, phase As Integer) As Double
-        ' NoArmour is True whenever armour_en is anything other than exactly "No". The last branch
-        ' below therefore serves only the "No" case.
-        Dim NoArmour As Boolean = Not (cables(cable)("armour_en") = "No")
+        ' NoArmour is True only when armour_en is exactly "No". The last branch below therefore
+        ' serves every other value.
+        Dim NoArmour As Boolean = (cables(cable)("armour_en") = "No")
         Dim PVC As Boolean = cables(cable)("insulation") = "PVC"
         ' This branch ignores the phase argument. Each PVC value is 3.2 times the non-PVC value
         ' for the same section, e.g. 0.103 × 3.2 = 0.3296. An edit to one list is not carried into
