@@ -286,8 +286,9 @@ Public Class ElectricalInstallationCertificate
                 ' P1_Designer_1_Sign_File getter, that is, after getRelativeFilePath.
                 If Me._P1_Designer_1_Sign_use AndAlso IO.File.Exists(P1_Designer_1_Sign_File) Then
 
-                    Dim sourceImage As New Bitmap(P1_Designer_1_Sign_File)
-                    Return ImageToByte(sourceImage, Nothing)
+                    Using sourceImage As New Bitmap(P1_Designer_1_Sign_File)
+                        Return ImageToByte(sourceImage, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
@@ -355,8 +356,9 @@ Public Class ElectricalInstallationCertificate
                 ' This one uses the stored field as it was set, not the path from the getter.
                 If Me._P1_Designer_2_Sign_use AndAlso IO.File.Exists(Me._P1_Designer_2_Sign_File) Then
 
-                    Dim sourceImage As New Bitmap(Me._P1_Designer_2_Sign_File)
-                    Return ImageToByte(sourceImage, Nothing)
+                    Using sourceImage As New Bitmap(Me._P1_Designer_2_Sign_File)
+                        Return ImageToByte(sourceImage, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
@@ -436,8 +438,9 @@ Public Class ElectricalInstallationCertificate
                 ' one returned by getRelativeFilePath.
                 If P1_Construction_1_Sign_use AndAlso IO.File.Exists(P1_Construction_1_Sign_File) Then
 
-                    Dim sourceImage As New Bitmap(P1_Construction_1_Sign_File)
-                    Return ImageToByte(sourceImage, Nothing)
+                    Using sourceImage As New Bitmap(P1_Construction_1_Sign_File)
+                        Return ImageToByte(sourceImage, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
@@ -513,8 +516,9 @@ Public Class ElectricalInstallationCertificate
 
                 If Me.P1_Inspection_1_Sign_use AndAlso IO.File.Exists(P1_Inspection_1_Sign_File) Then
 
-                    Dim sourceImage As New Bitmap(P1_Inspection_1_Sign_File)
-                    Return ImageToByte(sourceImage, Nothing)
+                    Using sourceImage As New Bitmap(P1_Inspection_1_Sign_File)
+                        Return ImageToByte(sourceImage, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
@@ -581,8 +585,9 @@ Public Class ElectricalInstallationCertificate
 
                 If Me.P1_Inspection_2_Sign_use AndAlso IO.File.Exists(P1_Inspection_2_Sign_File) Then
 
-                    Dim sourceImage As New Bitmap(P1_Inspection_2_Sign_File)
-                    Return ImageToByte(sourceImage, Nothing)
+                    Using sourceImage As New Bitmap(P1_Inspection_2_Sign_File)
+                        Return ImageToByte(sourceImage, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
@@ -659,8 +664,9 @@ Public Class ElectricalInstallationCertificate
                 ' P1_DesignConstructInspect_1_Sign_File getter.
                 If Me._P1_DesignConstructInspect_1_Sign_use AndAlso IO.File.Exists(_P1_DesignConstructInspect_1_Sign_File) Then
 
-                    Dim sourceImage As New Bitmap(_P1_DesignConstructInspect_1_Sign_File)
-                    Return ImageToByte(sourceImage, Nothing)
+                    Using sourceImage As New Bitmap(_P1_DesignConstructInspect_1_Sign_File)
+                        Return ImageToByte(sourceImage, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
@@ -725,8 +731,9 @@ Public Class ElectricalInstallationCertificate
 
                 If Me._P1_DesignConstructInspect_2_Sign_use AndAlso IO.File.Exists(_P1_DesignConstructInspect_2_Sign_File) Then
 
-                    Dim sourceImage As New Bitmap(_P1_DesignConstructInspect_2_Sign_File)
-                    Return ImageToByte(sourceImage, Nothing)
+                    Using sourceImage As New Bitmap(_P1_DesignConstructInspect_2_Sign_File)
+                        Return ImageToByte(sourceImage, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
 
