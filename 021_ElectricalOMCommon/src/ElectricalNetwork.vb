@@ -602,6 +602,7 @@ Public Class ElectricalNetwork
 
         ' branches are admitance matrixes
         For Each itm As Branch In Branches
+            If itm.IsClosed = False Then Continue For
             Dim b1 As Bus = Buses(itm.FromBus)
             Dim b2 As Bus = Buses(itm.ToBus)
 
@@ -693,8 +694,8 @@ Public Class ElectricalNetwork
             Dim Ypf As Complex = Complex.Reciprocal(New Complex(itm.R1 / b2.ZBase, itm.X1 / b2.ZBase))  'branch admitance
             Dim YN As Complex = Complex.Reciprocal(New Complex(itm.RN / b2.ZBase, itm.XN / b2.ZBase))  'branch admitance
 
-            Dim I_pf = Ypf * Ibase
-            Dim I_N = YN * Ibase
+            Dim I_pf = Ypf
+            Dim I_N = YN
 
 
             Dim I_phases(3) As Complex
