@@ -93,8 +93,9 @@ Public Class EmergencyLightingRecords2025
                 ' Returns Nothing when the flag is off, the path is Nothing or missing, or the
                 ' file can't be loaded, because any exception is swallowed.
                 If _CompetentPersonSign_use AndAlso IO.File.Exists(_CompetentPersonSign_File) Then
-                    Dim ppeTestingSign As New Bitmap(_CompetentPersonSign_File)
-                    Return Functions.ImageToByte(ppeTestingSign, Nothing)
+                    Using ppeTestingSign As New Bitmap(_CompetentPersonSign_File)
+                        Return Functions.ImageToByte(ppeTestingSign, Nothing)
+                    End Using
                 End If
             Catch ex As Exception
             End Try
