@@ -58,6 +58,8 @@
             End If
         Next
         res.ID = Functions.getGUID(False)
+        res.ExcludeDeviceList = Me.ExcludeDeviceList
+        res.InspectionExcludeAll = Me.InspectionExcludeAll
 
         'Devices need updates when reference works
         'ExtraFields need updates when reference works
