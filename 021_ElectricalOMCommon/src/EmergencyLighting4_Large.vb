@@ -89,6 +89,7 @@ Public Class EmergencyLighting4_Large
         res.DesignInspectionExcludeAll = DesignInspectionExcludeAll
         res.InstallInspectionExcludeAll = InstallInspectionExcludeAll
         res.VerificationInspectionExcludeAll = VerificationInspectionExcludeAll
+        res.ExcludeDeviceList = ExcludeDeviceList
 
         ' An empty source list stays empty here, so the getter on the copy builds a fresh template
         ' on first read.
