@@ -9,18 +9,20 @@ Public Class FileExistsHelper
     ''' </summary>
     Public Shared Function FileExists(ByVal file As String, Optional timeOut As Integer = 2000) As Boolean
 
-        ' State is shared across calls, so the result comes back through m_Exists.
+        ' Each call keeps its own result, so concurrent or abandoned checks do not mix paths.
         m_File = file
         m_Exists = False
+        Dim exists As Boolean = False
 
         ' The token cancels itself after timeOut milliseconds (2000 by default). Wait then throws
         ' OperationCanceledException and False is returned.
         Using ts As New Threading.CancellationTokenSource(timeOut)
             Try
-                Dim t = Threading.Tasks.Task.Run(AddressOf CallFileExists, ts.Token)
+                Dim t = Threading.Tasks.Task.Run(Function() My.Computer.FileSystem.FileExists(file), ts.Token)
                 t.Wait(ts.Token)
+                exists = t.Result
             Catch ex As OperationCanceledException
-                m_Exists = False
+                exists = False
             Catch ex As AggregateException
                 ' Errors from the check are only printed, and the result stays False.
                 For Each exception In ex.InnerExceptions
@@ -28,7 +30,7 @@ Public Class FileExistsHelper
                 Next
             End Try
         End Using
-        Return m_Exists
+        Return exists
     End Function
 
     Private Shared Sub CallFileExists()
