@@ -182,6 +182,7 @@ Public Class FireAlarm5_Inspection
         Next
         ' InspectionExcludeAll is a field, not a property, so the loop above misses it.
         ret.InspectionExcludeAll = InspectionExcludeAll
+        ret.ObservationsSorting = ObservationsSorting
         ' Starting empty lets the copy build its own default items on first read when the source
         ' had none.
         ret._InspectionItems = New List(Of InspectedItem)
