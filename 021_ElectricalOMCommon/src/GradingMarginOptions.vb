@@ -39,6 +39,6 @@ Public Class GradingMarginOptions
     End Sub
 
     Private Sub CheckBoxFixedFault_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBoxFixedFault.CheckedChanged
-        NumericUpDownFixedFault.Enabled = Me.CheckBoxFixedFault.Checked
+        NumericUpDownFixedFault.Enabled = Me.CheckBoxEnableMin.Checked AndAlso Me.CheckBoxFixedFault.Checked
     End Sub
 End Class
