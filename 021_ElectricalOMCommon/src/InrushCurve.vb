@@ -51,7 +51,7 @@ Public Class InrushContribution
             Case InrushDecay.Exponential
                 If Tau > 0 Then
                     Return Running + (Inrush - Running) *
-                                     Math.Exp(-(Math.Max(t, 0.01) - Duration) / Tau)
+                                     Math.Exp(-(Math.Max(Math.Max(t, 0.01), Duration) - Duration) / Tau)
                 End If
         End Select
 
