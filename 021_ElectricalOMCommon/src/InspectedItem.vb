@@ -138,7 +138,7 @@ Public Class InspectedItem
                         maxClassification = o.ClassificationCode
                     ElseIf maxClassification <> "C2" AndAlso o.ClassificationCode IsNot Nothing AndAlso o.ClassificationCode = "C3" Then
                         maxClassification = "C3"
-                    ElseIf maxClassification <> "C3" Then 'clasif is A
+                    ElseIf maxClassification <> "C3" AndAlso maxClassification <> "C2" Then 'clasif is A
                         maxClassification = o.ClassificationCode
                     End If
                 Next
@@ -172,9 +172,9 @@ Public Class InspectedItem
                         Return "C1"
                     ElseIf maxClassification <> "C2" AndAlso o.ClassificationCode IsNot Nothing AndAlso o.ClassificationCode = "C3" Then
                         maxClassification = "C3"
-                    ElseIf maxClassification <> "C3" Then 'clasif is A
+                    ElseIf maxClassification <> "C3" AndAlso maxClassification <> "C2" Then 'clasif is A
                         maxClassification = o.ClassificationCode
-                    Else
+                    ElseIf o.ClassificationCode = "C2" Then
                         maxClassification = o.ClassificationCode
                     End If
                 Next
