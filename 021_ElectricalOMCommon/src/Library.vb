@@ -74,7 +74,12 @@ Public Class Library
             .Stamp = stamp
         }
         ' If Open throws, neither the count nor the cache is updated.
-        e.Component.Document.Open(path)
+        Try
+            e.Component.Document.Open(path)
+        Catch
+            Try : e.Component.Dispose() : Catch : End Try
+            Throw
+        End Try
         _shared_library_open_count += 1
         _shared_libraries(path) = e
         Return e.Component.Document
@@ -324,10 +329,12 @@ Public Class Library
     ''' False if opening, copying or saving throws.
     ''' </summary>
     Public Shared Function MergeLibrary(ByVal from_file As String, ByVal to_file As String) As Boolean
+        Dim cfrom As vdDocumentComponent = Nothing
+        Dim cTo As vdDocumentComponent = Nothing
         Try
-            Dim cfrom As New vdDocumentComponent()
+            cfrom = New vdDocumentComponent()
             cfrom.Document.Open(from_file)
-            Dim cTo As New vdDocumentComponent()
+            cTo = New vdDocumentComponent()
             cTo.Document.Open(to_file)
             Dim changes As Boolean = False
             For Each bl As vdBlock In cfrom.Document.Blocks
@@ -339,10 +346,15 @@ Public Class Library
             If changes Then
                 cTo.Document.SaveAs(to_file)
             End If
-            cfrom.Dispose()
-            cTo.Dispose()
             Return True
         Catch ex As Exception
+        Finally
+            If cfrom IsNot Nothing Then
+                Try : cfrom.Dispose() : Catch : End Try
+            End If
+            If cTo IsNot Nothing Then
+                Try : cTo.Dispose() : Catch : End Try
+            End If
         End Try
         Return False
     End Function
@@ -396,6 +408,7 @@ Public Class Library
             demodoc.Document.Open(_custom_frame_box_library)
             Dim block As vdBlock = demodoc.Document.Blocks.FindName(bname)
             If block Is Nothing Then
+                demodoc.Dispose()
                 Return getDefaultFrameBlock("")
             End If
             Return block
