@@ -325,11 +325,11 @@ Partial Public Class DeviceIn
         ' adjustable RCDs use the caller's mA and rated current in place of the device values.
         If RCD_Adjustable Then
             If RCD_Type = DeviceType.ELR Then
-                Return descr_2 & DeviceType.ELR & If(OneLine, " ", vbCrLf) & adjustable_ma & "mA" & If(OneLine, " ", vbCrLf) & adjustable_t & "s"
+                Return DeviceType.ELR & If(OneLine, " ", vbCrLf) & adjustable_ma & "mA" & If(OneLine, " ", vbCrLf) & adjustable_t & "s" & descr_2
             ElseIf RCD_Type = DeviceType.GFCI Then
-                Return descr_2 & DeviceType.GFCI & If(OneLine, " ", vbCrLf) & adjustable_ma & "mA" & If(OneLine, " ", vbCrLf) & adjustable_t & "s"
+                Return DeviceType.GFCI & If(OneLine, " ", vbCrLf) & adjustable_ma & "mA" & If(OneLine, " ", vbCrLf) & adjustable_t & "s" & descr_2
             ElseIf RCD_Type = DeviceType.GFR Then
-                Return descr_2 & DeviceType.GFR & If(OneLine, " ", vbCrLf) & adjustable_ma & "mA" & If(OneLine, " ", vbCrLf) & adjustable_t & "s"
+                Return DeviceType.GFR & If(OneLine, " ", vbCrLf) & adjustable_ma & "mA" & If(OneLine, " ", vbCrLf) & adjustable_t & "s" & descr_2
             Else
                 rcd_ma = adjustable_ma
                 rcd_in = adjustable_in
@@ -892,6 +892,7 @@ Partial Public Class DeviceIn
                                 If _Ics415DC = -1 Then
                                     _Ics415DC = _Ics_dc
                                 End If
+                                Exit For
                             End If
                         End If
 
@@ -952,6 +953,7 @@ Partial Public Class DeviceIn
                                 If _Ics415 = -1 Then
                                     _Ics415 = _Ics
                                 End If
+                                Exit For
                             End If
                         End If
 
