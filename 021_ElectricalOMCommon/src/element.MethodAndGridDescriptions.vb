@@ -53,7 +53,7 @@ Partial Public Class element
             Else
                 ref = method.Item("reference17")
             End If
-            If GlobalData.Regulation = GlobalData.EnumRegulation._18th2026 OrElse GlobalData.IsIECFamily() AndAlso ref = "D" Then
+            If (GlobalData.Regulation = GlobalData.EnumRegulation._18th2026 OrElse GlobalData.IsIECFamily()) AndAlso ref = "D" Then
                 If data.ContainsKey("RefIEC") Then ref = data.Item("RefIEC")
             End If
             ' The hyphen joins the reference to the short description, e.g. "D-description". Under
@@ -110,7 +110,7 @@ Partial Public Class element
         ElseIf Not SPD AndAlso kind = "1000" Then
             Return False
         Else
-            Return UseCableCheck() AndAlso TypeElement.ThreePhaseSetting <> Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TP
+            Return UseCableCheck(allow_final_loads) AndAlso TypeElement.ThreePhaseSetting <> Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TP
         End If
     End Function
 
