@@ -214,7 +214,7 @@ Partial Public Class PDViewer
         ' or the reselection throws.
         Me.CurveViewer1.HoldSettingsPanel = True
         Try
-            _main.DiscriminationStudyControl1.Init()
+            If _main IsNot Nothing Then _main.DiscriminationStudyControl1.Init()
             If activepdsetting IsNot Nothing Then
                 For Each curve In Me.CurveViewer1.CurveInstances
                     If curve._index_sld = activepdsetting._index_sld Then
