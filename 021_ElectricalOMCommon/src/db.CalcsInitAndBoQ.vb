@@ -65,7 +65,7 @@ Partial Public Class db
                 ' the tail's R_min.
                 RplusRconductor_Fneu = n.Rpn_circuit + 2 * R_meterConductor_R_min
                 Dim XplusXconductor_Fneu As Double
-                XplusXconductor_Fneu = (n.Xpn_circuit + 2 * R_meterConductor_R_min)
+                XplusXconductor_Fneu = (n.Xpn_circuit + 2 * R_meterConductor_X)
                 Dim doub_n As Double = Math.Sqrt(RplusRconductor_Fneu * RplusRconductor_Fneu + XplusXconductor_Fneu * XplusXconductor_Fneu)
                 n.IpnLimited = Ipnf * n.VoltsPhase / (doub_n * 1000)
             End If
