@@ -174,6 +174,7 @@ Namespace Global.ElectricalOMCommon
                                 Dim ee = db.OverloadRunToDevices()
                                 If ee.HasDevices Then
                                     db.VoltageStepForFaultLevel = ee.VoltStep
+                                    VoltStep = ee.VoltStep
                                     eff_elem = ee.Devices(0)
                                     FromInn = ee.Inn
                                     Return Math.Round(FromInn * VoltStep, 2)
@@ -184,7 +185,8 @@ Namespace Global.ElectricalOMCommon
                                 Dim ee = CType(db.Nodes(0), element).getInnEffective(CType(db.Nodes(0), element).Inn, db, db.VoltageStepForFaultLevel, eff_elem)
                                 If ee > 0 Then
                                     FromInn = ee
-                                    Return Math.Round(FromInn * VoltStep, 2)
+                                    VoltStep = db.VoltageStepForFaultLevel
+                                    Return ee
                                 End If
                             End If
                         End If
