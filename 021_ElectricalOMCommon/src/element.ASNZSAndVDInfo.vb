@@ -282,6 +282,7 @@ Partial Public Class element
             If m Is Nothing Then Exit Property
             Dim undoId As Integer
             CType(TreeView, Tree.TreeView)._RaiseNeedsBeginUndo("InfoNECContLoad", True, undoId)
+            _add_undo_item(New Tree.ProperyUndoAction(Me, NameOf(InfoNECContLoad), NECContLoad))
             NECContLoad = value
             CType(TreeView, Tree.TreeView)._RaiseNeedsEndUndo(undoId)
             CType(TreeView, Tree.TreeView)._RaiseNeedsUpdateCalcs()
