@@ -334,7 +334,11 @@ Partial Public Class supply
         If ParallelSources.Count > 1 Then
 
             Dim db_for_parallel As db = MainDbForParallelSource()
-            If db_for_parallel Is Nothing Then Return
+            If db_for_parallel Is Nothing Then
+                GlobalData.UnderParallelOperationSumbit = False
+                SkipRaiseDrawConductor = False
+                Return
+            End If
 
             Dim suppliesReachedThroughTies As New List(Of supply)
             Dim supplies_reached_through_ties As List(Of supply) = Nothing
@@ -418,7 +422,7 @@ Partial Public Class supply
                     ps.UseCurrentLimitingHVProtection = UseCurrentLimitingHVProtection
                     ps._DC_Ikm = _DC_Ikm
                     ps._ParallelProtection = _ParallelProtection
-                    ps._ParallelProtectionDerating = _ParallelProtection
+                    ps._ParallelProtectionDerating = _ParallelProtectionDerating
 
                     ' SourceKind and the description are refreshed after SupplySymbolName has been
                     ' copied, so they follow the new symbol.
