@@ -40,6 +40,8 @@ Public Class MultiLinePGTextBox
         grid.Text = TryCast(value, String)
         ' Blocks until the drop-down closes. Whatever text the box holds then is returned.
         _editorService.DropDownControl(grid)
-        Return grid.Text
+        Dim result As String = grid.Text
+        grid.Dispose()
+        Return result
     End Function
 End Class
