@@ -286,6 +286,8 @@ Public Class OverloadRelaySelector
             LabelSelected.Text = OverloadRelayCurve.RelayText(dv) & If(c = OverloadRelayCurve.EnumOverloadClass.NoClass, "", "   (" & OverloadRelayCurve.ClassText(c, _en) & ")") &
                                  If(_setting > 0 AndAlso Not OverloadRelayCurve.InRange(dv, _setting),
                                     If(_en, "   - the O/L setting " & _setting & " A is outside this range", "   - η ρύθμιση " & _setting & " A είναι εκτός της περιοχής"), "")
+        ElseIf ListManufacturers.Items.Count > 0 Then
+            LabelSelected.Text = ""
         End If
     End Sub
 
