@@ -103,7 +103,7 @@ Partial Public Class PDEditor
             Dim d As DeviceInXBinder = CType(_x, DeviceInXBinder)
             If d.HasSettings Then
                 If d.x.Element("Settings").Element("GCs") IsNot Nothing Then
-                    _copy_setting = d.x.Element("Settings").Element("GCs")
+                    _copy_setting = New XElement(d.x.Element("Settings").Element("GCs"))
                 End If
             End If
         End If
@@ -115,7 +115,7 @@ Partial Public Class PDEditor
             Dim d As DeviceInXBinder = CType(_x, DeviceInXBinder)
             If d.HasSettings Then
                 If d.x.Element("Settings").Element("GTs") IsNot Nothing Then
-                    _copy_setting = d.x.Element("Settings").Element("GTs")
+                    _copy_setting = New XElement(d.x.Element("Settings").Element("GTs"))
                 End If
             End If
         End If
