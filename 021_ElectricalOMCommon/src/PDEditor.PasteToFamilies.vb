@@ -264,7 +264,7 @@ Partial Class PDEditor
                                 xe.Remove()
                             Next
                         Else
-                            .x.Add(New XElement("Settings"))
+                            If .x.Element("Settings") Is Nothing Then .x.Add(New XElement("Settings"))
                             .x.Element("Settings").Add(New XElement("SCs"))
                         End If
                         ' The new entry always has HasOff set to 0 and a single SCV child.
@@ -302,7 +302,7 @@ Partial Class PDEditor
                                 xe.Remove()
                             Next
                         Else
-                            .x.Add(New XElement("Settings"))
+                            If .x.Element("Settings") Is Nothing Then .x.Add(New XElement("Settings"))
                             .x.Element("Settings").Add(New XElement("SCs"))
                         End If
                         Dim e1 As New XElement("SC", {(New XAttribute("Setting", "SC")), (New XAttribute("HasOff", "0"))})
