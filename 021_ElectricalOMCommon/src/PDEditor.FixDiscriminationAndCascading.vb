@@ -123,6 +123,11 @@ Partial Public Class PDEditor
                             If a.Attribute("ID").Value = ndn.Id Then
                                 l.Add(a)
                             End If
+                            For Each b In a.Elements
+                                If b.Attribute("ID").Value = ndn.Id Then
+                                    l.Add(b)
+                                End If
+                            Next
                         Next
                         For Each a In l
                             a.Remove()
