@@ -1,10 +1,12 @@
+Imports System.Globalization
+
 Partial Public Class PDEditor
     Inherits Form
 
     ''' <summary>
     ''' Normalizes a curve so its lowest y is exactly 0.1 and its highest y is 10000. It does
-    ''' nothing unless the lowest y is below 0.1. Children are read by their "x" and "y" attributes,
-    ''' and CDbl parses them with the current culture.
+    ''' nothing unless the curve has two points or more and the lowest y is below 0.1. Children are
+    ''' read by their "x" and "y" attributes, and they are parsed with the invariant culture.
     ''' </summary>
     Public Sub fixPoints(x As XElement)
         If x IsNot Nothing Then
@@ -13,9 +15,9 @@ Partial Public Class PDEditor
             Dim xP As XElement = Nothing
             For Each v In x.Elements
                 If xP Is Nothing Then xP = v
-                c.Add(New CurvePoint(CDbl(v.Attribute("x").Value), CDbl(v.Attribute("y").Value)))
+                c.Add(New CurvePoint(Double.Parse(v.Attribute("x").Value, CultureInfo.InvariantCulture), Double.Parse(v.Attribute("y").Value, CultureInfo.InvariantCulture)))
             Next
-            If c.Count = 0 Then Exit Sub
+            If c.Count < 2 Then Exit Sub
             ' Sorts ascending by y only. Points with equal y keep no guaranteed order, and x plays
             ' no part.
             c.Sort(Function(a, b) If(a.y = b.y, 0, If(a.y < b.y, -1, If(a.y > b.y, 1, 0))))
@@ -168,7 +170,7 @@ Partial Public Class PDEditor
                 If diI.GetSettings(DeviceIn.DeviceSetting.SettingTypes.LC) IsNot Nothing Then
                     For Each xC In diI.GetSettings(DeviceIn.DeviceSetting.SettingTypes.LC).Elements
                         If e.RowIndex = riga Then
-                            If xC.Attribute("Setting") IsNot Nothing Then xC.Attribute("Setting").Value = DataGridViewLC.Rows(e.RowIndex).Cells(0).Value
+                            If xC.Attribute("Setting") IsNot Nothing Then xC.Attribute("Setting").Value = Convert.ToString(DataGridViewLC.Rows(e.RowIndex).Cells(0).Value)
                             Exit Sub
                         Else
                             riga += 1
@@ -229,11 +231,11 @@ Partial Public Class PDEditor
                                 ' per-curve values are left alone.
                                 If uS = True.ToString Then
                                     If max Then
-                                        ' Assigning a Double to Value converts it with
-                                        ' current-culture formatting.
-                                        x.Attribute("StepMaxTol").Value = t
+                                        ' The Double is written with invariant
+                                        ' formatting.
+                                        x.Attribute("StepMaxTol").Value = t.ToString(CultureInfo.InvariantCulture)
                                     Else
-                                        x.Attribute("StepMinTol").Value = t
+                                        x.Attribute("StepMinTol").Value = t.ToString(CultureInfo.InvariantCulture)
                                     End If
                                     Continue For
                                 End If
@@ -243,9 +245,9 @@ Partial Public Class PDEditor
                             For Each w In x.Elements
                                 For Each z In w.Elements
                                     If max Then
-                                        z.Attribute("Tmax").Value = t
+                                        z.Attribute("Tmax").Value = t.ToString(CultureInfo.InvariantCulture)
                                     Else
-                                        z.Attribute("Tmin").Value = t
+                                        z.Attribute("Tmin").Value = t.ToString(CultureInfo.InvariantCulture)
                                     End If
                                 Next
                             Next
@@ -277,9 +279,9 @@ Partial Public Class PDEditor
                                 Dim uS As String = x.Attribute("UseStep").Value
                                 If uS = True.ToString Then
                                     If max Then
-                                        x.Attribute("StepMaxTol").Value = t
+                                        x.Attribute("StepMaxTol").Value = t.ToString(CultureInfo.InvariantCulture)
                                     Else
-                                        x.Attribute("StepMinTol").Value = t
+                                        x.Attribute("StepMinTol").Value = t.ToString(CultureInfo.InvariantCulture)
                                     End If
                                     Continue For
                                 End If
@@ -287,9 +289,9 @@ Partial Public Class PDEditor
                             For Each w In x.Elements
                                 For Each z In w.Elements
                                     If max Then
-                                        z.Attribute("Tmax").Value = t
+                                        z.Attribute("Tmax").Value = t.ToString(CultureInfo.InvariantCulture)
                                     Else
-                                        z.Attribute("Tmin").Value = t
+                                        z.Attribute("Tmin").Value = t.ToString(CultureInfo.InvariantCulture)
                                     End If
                                 Next
                             Next
