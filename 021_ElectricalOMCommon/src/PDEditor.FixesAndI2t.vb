@@ -82,8 +82,9 @@ Partial Public Class PDEditor
     End Sub
     Private Sub ToolStripButtonFixTM_Click(sender As Object, e As EventArgs) Handles ToolStripButtonFixTM.Click
         If MessageBox.Show("Fix for TM devices! " & "Confirm", "Message", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
-            ' Assumes a node is selected and that it has a parent; the fix runs across every
+            ' Needs a selected node that has a parent; the fix runs across every
             ' sibling of the selected node.
+            If TreeView1.SelectedNode Is Nothing OrElse TreeView1.SelectedNode.Parent Is Nothing Then Return
             Dim parentnode As TreeNode = TreeView1.SelectedNode.Parent
             For Each d As TreeNode In parentnode.Nodes
 
@@ -123,6 +124,7 @@ Partial Public Class PDEditor
 
     Private Sub Button9_Click_1(sender As Object, e As EventArgs) Handles Button9.Click
         If MessageBox.Show("Confirm", "Message", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
+            If TreeView1.SelectedNode Is Nothing OrElse TreeView1.SelectedNode.Parent Is Nothing Then Return
             Dim parentnode As TreeNode = TreeView1.SelectedNode.Parent
             ' Read once before the loop, since selecting another node may refill these controls
             ' with that node's values.
@@ -343,6 +345,7 @@ Partial Public Class PDEditor
 
     End Sub
     Private Sub DataGridViewLT_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewLT.CellEndEdit
+        If DataGridViewLT.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is Nothing Then Return
 
         If TypeOf _x Is DeviceInXBinder Then
             Dim di As DeviceInXBinder = _x
