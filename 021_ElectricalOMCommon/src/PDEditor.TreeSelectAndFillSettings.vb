@@ -95,7 +95,7 @@ Partial Public Class PDEditor
                     Dim deviceTypeAsString As DeviceType.EnumDeviceInType = CInt(x.Parent.Parent.Parent.Attribute("Type").Value)
                     ComboBoxType.SelectedItem = deviceTypeAsString.ToString
                     Dim deviceTrippingTypeAsString As DeviceFamely.EnumTrippingType = CInt(x.Parent.Parent.Attribute("TrippingType").Value)
-                    ComboBoxTrippingSettingType.SelectedItem = deviceTrippingTypeAsString.ToString
+                    ComboBoxTrippingSettingType.SelectedItem = Functions.GetPropertyDescription(deviceTrippingTypeAsString)
                     ' This replaces the device's own Name set above with the family's Name.
                     TextBoxDescription.Text = x.Parent.Parent.Attribute("Name").Value
                     TextBoxCompliance.Text = x.Parent.Parent.Attribute("Compliance").Value
@@ -183,7 +183,7 @@ Partial Public Class PDEditor
                     CheckBoxMakeSC_I_ForTM.Checked = DirectCast(_x, DeviceFamelyXBinder).SCasINST
                     Dim deviceTrippingTypeAsString As DeviceFamely.EnumTrippingType = CInt(x.Attribute("TrippingType").Value)
                     ' For a family the combo is given the property description of the tripping
-                    ' type, while a device gives the enum name.
+                    ' type, as it is for a device.
                     ComboBoxTrippingSettingType.SelectedItem = Functions.GetPropertyDescription(deviceTrippingTypeAsString)
 
 
