@@ -20,7 +20,7 @@ Partial Public Class PDEditor
         ' The setting name depends on the text of the top ancestor of the selected node. It
         ' becomes "I1" when that text contains the marker and stays "Ir" otherwise.
         If TreeView1.SelectedNode IsNot Nothing Then
-            Dim parent = TreeView1.SelectedNode.Parent
+            Dim parent = TreeView1.SelectedNode
             While parent.Parent IsNot Nothing
                 parent = parent.Parent
             End While
@@ -102,10 +102,10 @@ Partial Public Class PDEditor
         ' The selected row index maps into LTs, which FillSettingsLT fills in the same order as
         ' the DataGridViewLT rows. The two must stay in step, or rows are written under the wrong
         ' LT element.
-        If DataGridViewLT.SelectedCells.Count > 0 Then
+        If DataGridViewLT.SelectedCells.Count > 0 AndAlso DataGridViewLT.SelectedCells(0).RowIndex < LTs.Count Then
             refLTs = LTs(DataGridViewLT.SelectedCells(0).RowIndex)
         End If
-        If refLTs Is Nothing Then refLTs = x.Element("Settings").Element("LTs")
+        If refLTs Is Nothing Then refLTs = x.Element("Settings").Element("LTs").Element("LT")
 
 
 
