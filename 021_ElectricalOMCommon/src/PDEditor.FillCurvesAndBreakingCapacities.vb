@@ -20,6 +20,7 @@ Partial Public Class PDEditor
             ' Grid rows and LCPlugs stay parallel, so row i shows LCPlugs(i), and
             ' DataGridViewLCP_SelectionChanged indexes by that.
             DataGridViewLCP.Rows.Clear()
+            DataGridViewLCV.Rows.Clear()
             LCPlugs.Clear()
             For Each el As XElement In LCs(index).Elements
                 DataGridViewLCP.Rows.Add(el.Attribute("Plug").Value)
