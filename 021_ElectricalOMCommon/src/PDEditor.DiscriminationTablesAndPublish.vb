@@ -44,7 +44,7 @@ Partial Public Class PDEditor
                 For Each e1 In DeviceInXBinder.DeviceFamelyXBinder.x.Parent.Parent.Elements()
                     Dim DeviceTypeXBinder = New DeviceTypeXBinder(e1)
                     For Each DeviceFamelyXBinder1 In DeviceTypeXBinder.DeviceFamelyXBinders
-                        If DeviceFamelyXBinder1.x IsNot DeviceInXBinder.x Then
+                        If DeviceFamelyXBinder1.x IsNot DeviceInXBinder.DeviceFamelyXBinder.x Then
                             ComboBoxAvailableDevicesForDiscrimination.Items.Add($"{DeviceFamelyXBinder1.Type.ToString} - {DeviceFamelyXBinder1.Name}")
                             DeviceFamelyXBindersDiscimination.Add(DeviceFamelyXBinder1)
                         End If
@@ -69,6 +69,7 @@ Partial Public Class PDEditor
     Private Sub ButtonAddDeviceForDiscrimination_Click(sender As Object, e As EventArgs) Handles ButtonAddDeviceForDiscrimination.Click
         ' Needs a selected item, because SelectedIndex -1 would index outside the list. The
         ' handler is then called to refresh the view of the table.
+        If ComboBoxAvailableDevicesForDiscrimination.SelectedIndex < 0 Then Return
         DiscriminatioTable.InitDownStream(DeviceFamelyXBindersDiscimination(ComboBoxAvailableDevicesForDiscrimination.SelectedIndex))
         ComboBoxAvailableDevicesForDiscrimination_SelectedIndexChanged(sender, e)
     End Sub
@@ -167,10 +168,9 @@ Partial Public Class PDEditor
                     If DeviceFamelyXBinder.Hidden Then Continue For
 
                     If label IsNot Nothing Then
-                        ' This strips the last two characters, the vbNewLine added above, and
-                        ' appends a dot trail. The label text must therefore be at least two
-                        ' characters long at this point.
-                        label.Text = originaltextForDevieTypes.Remove(originaltextForDevieTypes.Count - 2, 2) + temp + vbNewLine
+                        ' This strips the trailing vbNewLine added above, when present, and
+                        ' appends a dot trail.
+                        label.Text = If(originaltextForDevieTypes.EndsWith(vbNewLine), originaltextForDevieTypes.Remove(originaltextForDevieTypes.Length - 2, 2), originaltextForDevieTypes) + temp + vbNewLine
                         label.Invalidate()
                         label.Parent.Invalidate()
                         label.Parent.Refresh()
