@@ -14,7 +14,7 @@ Partial Public Class PDEditor
             ' ButtonGenerateId acts on the tree's selected node, so the selection is set before
             ' each simulated click. Recursion only enters children that have children of their
             ' own.
-            TreeView1.SelectedNode = n
+            TreeView1.SelectedNode = a
             ButtonGenerateId.PerformClick()
             If a.Nodes.Count > 0 Then
                 fixNode(a)
@@ -114,8 +114,8 @@ Partial Public Class PDEditor
                             End If
 
                             If D.CheckBoxUseThreshold.Checked Then
-                                xxD.Add(New XAttribute("DiscriminationUseLimit", True))
-                                xxD.Add(New XAttribute("Up_Down_In_Limit", D.NumericUpDown1.Value))
+                                xxD.SetAttributeValue("DiscriminationUseLimit", True)
+                                xxD.SetAttributeValue("Up_Down_In_Limit", D.NumericUpDown1.Value)
                             ElseIf D.CheckBoxTotal.Checked Then
                                 If xxD.Attribute("Total") Is Nothing Then
                                     xxD.Add(New XAttribute("Total", True.ToString()))
@@ -164,8 +164,8 @@ Partial Public Class PDEditor
                                 xxD.Attribute("Total").Value = False.ToString()
                             End If
                             If D.CheckBoxUseThreshold.Checked Then
-                                xxD.Add(New XAttribute("DiscriminationUseLimit", True))
-                                xxD.Add(New XAttribute("Up_Down_In_Limit", D.NumericUpDown1.Value))
+                                xxD.SetAttributeValue("DiscriminationUseLimit", True)
+                                xxD.SetAttributeValue("Up_Down_In_Limit", D.NumericUpDown1.Value)
                             ElseIf D.CheckBoxTotal.Checked Then
                                 If xxD.Attribute("Total") Is Nothing Then
                                     xxD.Add(New XAttribute("Total", True.ToString()))
