@@ -176,6 +176,14 @@ Partial Public Class PDEditor
                 ' fault curves, are stored empty.
                 If occ = singleEF AndAlso efc = "" Then occ = ""
 
+                Dim libCurves As String = f.LibCurves.Text.Trim()
+                ' Every non-blank "|" entry must be accepted by ParseRelayLibCurves, so the two
+                ' counts differ when any entry is rejected.
+                If libCurves.Split("|"c).Count(Function(p) p.Trim() <> "") <> DeviceFamely.ParseRelayLibCurves(libCurves).Count Then
+                    MessageBox.Show(Me, "Relay curves: every entry is slot:form:name:constants[:key], slot 31 to 54 (e.g. 31:pow:IEEE EI (ABB):6.407,0.025,2,1:md).", "Relay details", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Return
+                End If
+
                 rfb.RelayCurves = occ
                 rfb.RelayCurvesEF = efc
                 rfb.RelaySatIs = Convert.ToDouble(f.SatIs.Value)
@@ -190,14 +198,6 @@ Partial Public Class PDEditor
                 rfb.RelayTol = tolStr
                 rfb.RelayLabels = f.Labels.Text.Trim()
                 rfb.RelayLabelsEF = f.LabelsEF.Text.Trim()
-
-                Dim libCurves As String = f.LibCurves.Text.Trim()
-                ' Every non-blank "|" entry must be accepted by ParseRelayLibCurves, so the two
-                ' counts differ when any entry is rejected.
-                If libCurves.Split("|"c).Count(Function(p) p.Trim() <> "") <> DeviceFamely.ParseRelayLibCurves(libCurves).Count Then
-                    MessageBox.Show(Me, "Relay curves: every entry is slot:form:name:constants[:key], slot 31 to 54 (e.g. 31:pow:IEEE EI (ABB):6.407,0.025,2,1:md).", "Relay details", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Return
-                End If
 
                 rfb.RelayLibCurves = libCurves
 
@@ -219,8 +219,9 @@ Partial Public Class PDEditor
     Dim opens As SymbolsLibrary = New SymbolsLibrary
 
     Private Sub PictureBox6_Click(sender As Object, e As EventArgs) Handles PictureBox6.Click
-        Dim st As Slope_Tip = New Slope_Tip
-        st.ShowDialog()
+        Using st As Slope_Tip = New Slope_Tip
+            st.ShowDialog()
+        End Using
     End Sub
 
     Private Sub PictureBoxSymbol_Click(sender As Object, e As EventArgs) Handles PictureBoxSymbol.Click
