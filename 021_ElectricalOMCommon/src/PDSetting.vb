@@ -249,10 +249,14 @@ Public Class PDSetting
                     End If
                     CurveInstance.FigureEarthMax.Update()
                 Else
-                    ' An empty earth max curve removes its figure, which also skips the min and
-                    ' band update below.
+                    ' An empty earth max curve removes all three earth figures, as the min and
+                    ' band update below is then skipped.
                     If CurveInstance.FigureEarthMax IsNot Nothing Then CurveInstance.CurveViewer.ActiveDoc.Model.Entities.RemoveItem(CurveInstance.FigureEarthMax)
+                    If CurveInstance.FigureEarthMin IsNot Nothing Then CurveInstance.CurveViewer.ActiveDoc.Model.Entities.RemoveItem(CurveInstance.FigureEarthMin)
+                    If CurveInstance.FigureEarthWithHatch IsNot Nothing Then CurveInstance.CurveViewer.ActiveDoc.Model.Entities.RemoveItem(CurveInstance.FigureEarthWithHatch)
                     CurveInstance.FigureEarthMax = Nothing
+                    CurveInstance.FigureEarthMin = Nothing
+                    CurveInstance.FigureEarthWithHatch = Nothing
                 End If
             Else
                 If CurveInstance.FigureEarthMax IsNot Nothing Then CurveInstance.CurveViewer.ActiveDoc.Model.Entities.RemoveItem(CurveInstance.FigureEarthMax)
@@ -325,6 +329,7 @@ Public Class PDSetting
         ' underUpdate stops TrackBarValues_ValueChanged from writing the index back while this
         ' method positions the slider.
         underUpdate = True
+        TrackBarValues.Maximum = DeviceSetting.SettingLabels.Count
         If DeviceSetting.SelectedSettingIndex + 1 > TrackBarValues.Maximum Then
             TrackBarValues.Value = TrackBarValues.Maximum
         Else
@@ -374,7 +379,7 @@ Public Class PDSetting
             NumericUpDownOverwriteIr.Enabled = CheckBoxI2t.Checked
             ' While the tuned Ir applies, the slider is disabled so only the numeric value drives
             ' the curve.
-            TrackBarValues.Enabled = Not CheckBoxI2t.Checked
+            TrackBarValues.Enabled = Not CheckBoxI2t.Checked AndAlso DeviceSettingContainer.SettingsEnabled
         Else
             DeviceSetting.I2tEnabled = CheckBoxI2t.Checked
         End If
