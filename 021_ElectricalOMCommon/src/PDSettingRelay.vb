@@ -146,11 +146,11 @@ Public Class PDSettingRelay
                     _ci.FigureWithHatch = Nothing
                 End If
                 If (Not _ci.FigureMin Is Nothing) Then
-                    ' The FigureMax position is read before the removals below, so that FigureMin
+                    ' The FigureMax position is read after the removals below, so that FigureMin
                     ' is reinserted at it and the hatch one place after it.
-                    Dim iposition As Integer = _ci.FigureMin.Document.Model.Entities.GetObjectRealPosition(_ci.FigureMax)
                     _ci.FigureMin.Document.Model.Entities.RemoveItem(_ci.FigureMin)
                     _ci.FigureMin.Document.Model.Entities.RemoveItem(_ci.FigureWithHatch)
+                    Dim iposition As Integer = _ci.FigureMin.Document.Model.Entities.GetObjectRealPosition(_ci.FigureMax)
                     Dim oVertex As MiviTro.Geometry.Vertexes = _ci.GetPolyline(CurveViewer.CurveInstance.EnumCurveTypes.TimeAmps, dc, pi * psi, True, vlt, switches, _ci.CurveViewer.ARC_Flash_Mode).VertexList
                     If (Not oVertex Is Nothing) Then
                         _ci.FigureMin.VertexList = oVertex.Clone
@@ -277,6 +277,7 @@ Public Class PDSettingRelay
     Private Sub PictureBoxInfo_Click(sender As Object, e As EventArgs) Handles PictureBoxInfo.Click
         Dim frm = New RelayBrealerOpeningTimeInfo()
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub NumericUpDownOpenTime_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDownOpenTime.ValueChanged
