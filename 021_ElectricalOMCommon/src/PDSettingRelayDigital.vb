@@ -1191,7 +1191,9 @@ Public Class PDSettingRelayDigital
     End Sub
 
     Private Sub PictureBoxInfo_Click(sender As Object, e As EventArgs) Handles PictureBoxInfo.Click
-        Call New RelayBrealerOpeningTimeInfo().ShowDialog(Me)
+        Using infoForm As New RelayBrealerOpeningTimeInfo()
+            infoForm.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub NumericUpDownOpenTime_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDownOpenTime.ValueChanged
