@@ -176,6 +176,7 @@ Public Class PDSettings
         _settings = settings
         If settings IsNot Nothing Then
             Dim top As Double = 0
+            If settings.Count > 0 AndAlso settings(0).DeviceIn Is Nothing AndAlso ci IsNot Nothing Then settings(0)._din = ci.DeviceIn
             If settings.Count > 0 AndAlso settings(0).DeviceIn.ZSIAllowed Then
                 ZSI = New CheckBox()
                 ZSI.Checked = DeviceIn.GetZSI(settings)
@@ -233,10 +234,12 @@ Public Class PDSettings
                     ' Settings with a single value get no control.
                     If dev_set.Selected.SettingValues.Count > 1 Then
                         pictureBox = New PDSetting(dev_set, Me)
+                        Dim hideI2t As Boolean = False
                         If dev_set.Selected.SettingType = SettingTypes.LC Then
                             ' Only the first LC setting shows the I2t check box and the Ir
                             ' override.
                             If IR_ShownThis_Relay Then
+                                hideI2t = True
                                 DirectCast(pictureBox, PDSetting).CheckBoxI2t.Visible = False
                                 DirectCast(pictureBox, PDSetting).NumericUpDownOverwriteIr.Visible = False
                             End If
@@ -246,7 +249,7 @@ Public Class PDSettings
                         If dev_set.Selected.I2T > 0 AndAlso Not dev_set.Selected.I2tAlways Then
                             If dev_set.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay Then
                                 DirectCast(pictureBox, PDSetting).CheckBoxI2t.Visible = False
-                            Else
+                            ElseIf Not hideI2t Then
                                 DirectCast(pictureBox, PDSetting).CheckBoxI2t.Visible = True
                             End If
                         End If
