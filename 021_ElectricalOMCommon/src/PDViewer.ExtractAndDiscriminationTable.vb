@@ -20,7 +20,7 @@ Partial Public Class PDViewer
                 MessageBox.Show("License restriction. Action denied.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
-            Dim Doc As New vdDocumentComponent
+            Using Doc As New vdDocumentComponent
             Doc.Document.SupportPath = CurveViewer1.ActiveDoc.SupportPath
             For Each block As vdBlock In CurveViewer1.ActiveDoc.Blocks
                 ' Blocks are cloned into the new document so the inserts exported below still
@@ -127,6 +127,7 @@ Partial Public Class PDViewer
             If vdCommandAction.SaveAsEx(Doc.Document) Then
                 MessageBox.Show("Export completed!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
+            End Using
         Catch ex As Exception
             MessageBox.Show("Error:" & ex.Message)
         End Try
@@ -263,7 +264,7 @@ Partial Public Class PDViewer
             End If
         End If
         If UpstreamForTables IsNot Nothing AndAlso DownStreamForTables IsNot Nothing Then
-            Dim f As New DiscriminationTablePreview
+            Using f As New DiscriminationTablePreview
             ' When no table matches, a message is shown and the preview dialog never opens.
             If GlobalData.DiscriminationTablesRecords.CheckTableDiscrimination(UpstreamForTables, UpInnForTables, DownStreamForTables, DownInnForTables, IscMaxForTables, Nothing, False) = DiscriminationTablesRecords.DiscriminationTableResult.NotFound Then
                 MessageBox.Show("No selectivity table found for: " & vbCrLf & vbCrLf &
@@ -281,6 +282,7 @@ Partial Public Class PDViewer
             End If
             f.Init(UpstreamForTables, UpInnForTables, DownStreamForTables, DownInnForTables, IscMaxForTables)
             f.ShowDialog(_main)
+            End Using
         Else
             MessageBox.Show("No protective device found! Please select a circuit that includes a protective device before performing the check.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
