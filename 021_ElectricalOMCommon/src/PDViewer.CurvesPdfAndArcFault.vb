@@ -495,8 +495,9 @@ Partial Public Class PDViewer
     End Sub
 
     Private Sub InfoAboutLocationsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InfoAboutLocationsToolStripMenuItem.Click
-        Dim ArcInfo As New ArcFlashLocationsInfo
-        ArcInfo.ShowDialog(Me)
+        Using ArcInfo As New ArcFlashLocationsInfo
+            ArcInfo.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class
