@@ -81,8 +81,8 @@ Public Class PFCArc
         ElseIf en <= (200) Then
             EnaF = 200
             EnaC = 100
-            EnbF = 80
-            EnbC = 60
+            EnbF = 100
+            EnbC = 80
         ElseIf en <= (400) Then
             EnaF = 400
             EnaC = 130
