@@ -224,6 +224,9 @@ Public Class PlanAddDb
             Else
                 ComboBoxPhase.SelectedIndex = 0
                 ComboBoxPhase.Enabled = False
+                ' Moving from 3Ph to 1Ph raised the phase handler, which has already refilled the
+                ' way list for single phase.
+                If is3Ph Then Exit Sub
             End If
 
             ' A switchboard has no ways to choose, so the way list stays empty and disabled.
