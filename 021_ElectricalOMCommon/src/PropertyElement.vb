@@ -273,6 +273,7 @@ Public Class PropertyElement
                             ' Same sub-board rule as for a db.
                             If CType(OriginalObject, element).type = db.EnumType.SinglePhase AndAlso
                         CType(OriginalObject, element).Parent IsNot Nothing AndAlso
+                            TypeOf CType(OriginalObject, element).Parent Is db AndAlso
                             CType(CType(OriginalObject, element).Parent, db).isSwitchboard AndAlso
                         CType(CType(OriginalObject, element).Parent, db).type = db.EnumType.ThreePhase AndAlso
                             Not CType(OriginalObject, element).DC Then add = True
