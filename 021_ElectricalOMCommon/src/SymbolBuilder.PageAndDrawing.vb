@@ -258,10 +258,11 @@ Partial Public Class SymbolBuilder
         ' Only single-line and multi-line text open the editor. The dialog is modal, so editing
         ' finishes before the double-click returns.
         If TypeOf selEnt Is vdMText Or TypeOf selEnt Is vdText Then
-            Dim F As New TextEditor
+            Using F As New TextEditor
 
-            F.TextEntity = selEnt
-            F.ShowDialog(Me)
+                F.TextEntity = selEnt
+                F.ShowDialog(Me)
+            End Using
         End If
     End Sub
 
