@@ -229,6 +229,7 @@ Partial Public Class SymbolBuilder
         End If
 
         sl.SymbolsLibraryControl1.BuilderSelector = Nothing
+        sl.Dispose()
     End Sub
 
     Private Sub ToolStripComboBoxCategories_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripComboBoxCategories.SelectedIndexChanged
