@@ -218,7 +218,7 @@ Partial Public Class SymbolBuilder
                         Dim aml = TryCast(figure, vdMText)
                         If aml IsNot Nothing AndAlso aml.XProperties.Item("CAG") IsNot Nothing AndAlso aml.XProperties.Item("CAGUID") IsNot Nothing Then
                             ' Any GUID already present anywhere in the file is not written again.
-                            If attrTree.Descendants().FirstOrDefault(Function(process) process.Attribute("Guid").Value = aml.XProperties.Item("CAGUID")) Is Nothing Then
+                            If attrTree.Descendants().FirstOrDefault(Function(process) process.Attribute("Guid") IsNot Nothing AndAlso process.Attribute("Guid").Value = aml.XProperties.Item("CAGUID")) Is Nothing Then
                                 Dim elCust = New XElement("CustomAttribute",
                                         New XAttribute("Guid", aml.XProperties.Item("CAGUID")),
                                         New XAttribute("Name", aml.TextString.Substring(4)),
@@ -286,7 +286,7 @@ Partial Public Class SymbolBuilder
 
                 ' This local hides the LocalCustomAttributes field, which this handler does not
                 ' change.
-                Dim LocalCustomAttributes As Dictionary(Of String, CustomAttribute)
+                Dim LocalCustomAttributes As New Dictionary(Of String, CustomAttribute)
                 If _ActiveMain IsNot Nothing _
                     AndAlso _ActiveMain._schematics_control IsNot Nothing _
                     AndAlso _ActiveMain._schematics_control._ptr_root IsNot Nothing Then
