@@ -11,6 +11,7 @@ Imports MiviTro.Professional.vdFigures
 ''' </summary>
 Public Class SymbolsLibrary
     Public defRestName As String
+    Private previousDisableAutoSave As Boolean
     Public Sub New()
 
         ' This call is required by the designer.
@@ -107,17 +108,17 @@ Public Class SymbolsLibrary
     End Sub
 
     ''' <summary>
-    ''' Turns autosave back on whatever its state was before the dialog opened, so a caller that had
-    ''' already disabled it loses that setting.
+    ''' Restores the autosave state that was in effect before the dialog opened.
     ''' </summary>
     Private Sub SymbolsLibrary_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Functions.DisableAutoSave = False
+        Functions.DisableAutoSave = previousDisableAutoSave
     End Sub
 
     ''' <summary>
     ''' Paired with FormClosed, so autosave stays off for the dialog's whole lifetime.
     ''' </summary>
     Private Sub SymbolsLibrary_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        previousDisableAutoSave = Functions.DisableAutoSave
         Functions.DisableAutoSave = True
     End Sub
 End Class
