@@ -131,7 +131,7 @@ Public Class SymbolsLibraryControl
                 If Not bl.XProperties.FindName("Name") Is Nothing Then
 
                     Dim symname As String = bl.XProperties.FindName("Name").PropValue
-                    Dim symbol_category As String = bl.XProperties.FindName("Category").PropValue
+                    Dim symbol_category As String = If(bl.XProperties.FindName("Category") Is Nothing, "", bl.XProperties.FindName("Category").PropValue)
                     ' Matches the chosen category, or any category under "All". The name must
                     ' contain the search text, ignoring case; empty search text matches every
                     ' name.
@@ -435,6 +435,7 @@ Public Class SymbolsLibraryControl
             End If
 
         End If
+        S.Dispose()
 
     End Sub
     Public Sub ReBuildDirtyBlock(bb As vdBlock, originalBlock As vdBlock)
@@ -581,6 +582,7 @@ Public Class SymbolsLibraryControl
             SymbolsDocumentComponent.Document.Open(VDFFile)
             ComboBox1_SelectedIndexChanged(sender, e)
         End If
+        S.Dispose()
 
 
     End Sub
@@ -688,8 +690,9 @@ Public Class SymbolsLibraryControl
             Dim cmp As New vdDocumentComponent
             cmp.Document.Open(fd.FileName)
             For Each bl As vdBlock In cmp.Document.Blocks
-                SymbolsDocumentComponent.Document.Blocks.AddItem(bl.Clone(ActiveDoc))
+                SymbolsDocumentComponent.Document.Blocks.AddItem(bl.Clone(SymbolsDocumentComponent.Document))
             Next
+            cmp.Dispose()
             SymbolsDocumentComponent.Document.SaveAs(VDFFile)
             ComboBox1_SelectedIndexChanged(Nothing, Nothing)
             MessageBox.Show("Import completed!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
