@@ -240,6 +240,7 @@ Public Class SymbolsLibraryControlPlanTAB
         ' Tab order follows the block table order, so the block is also moved next to its new list
         ' neighbour. When dropped first it goes before the following item; otherwise it goes one
         ' past the preceding item. Items.Count > 1 guarantees index 1 exists here.
+        SymbolsDocumentComponent.Document.Blocks.RemoveItem(blk)
         If targetIndex = 0 Then
             newpos = SymbolsDocumentComponent.Document.Blocks.GetObjectRealPosition(lst.Items(targetIndex + 1).Tag)
         Else
@@ -248,7 +249,6 @@ Public Class SymbolsLibraryControlPlanTAB
         End If
 
         _ActiveMain.Cursor = Cursors.WaitCursor
-        SymbolsDocumentComponent.Document.Blocks.RemoveItem(blk)
         SymbolsDocumentComponent.Document.Blocks.InsertAt(newpos, blk)
         ' Save after every reorder so the new order survives a reload, since refreshSymbols
         ' rebuilds every tab in block table order.
@@ -338,11 +338,7 @@ Public Class SymbolsLibraryControlPlanTAB
         ' Keep the selected symbol's name, so an item whose block name equals it is selected again
         ' after the rebuild.
         If Block IsNot Nothing Then
-            If Block.XProperties.FindName("Name") IsNot Nothing Then
-                block_name = Block.XProperties.FindName("Name").PropValue
-            Else
-                block_name = Block.Name
-            End If
+            block_name = Block.Name
         End If
 
         Dim imageLists_Of_listViews As New Dictionary(Of ListView, ImageList)
@@ -1190,6 +1186,7 @@ callsymbolbuilder:
                 Dim itm As ListViewItem = CType(FindDlg.ListView1.SelectedItems(0).Tag, ListViewItem)
                 itm.Selected = True
                 itm.EnsureVisible()
+                FindDlg.Dispose()
                 Return
             Else
                 FindDlg.ListView1.BeginUpdate()
