@@ -952,7 +952,7 @@ Public Class TimeAmparesCurve
                 ' MaxCurveSelectivity keeps the settings curve as it was before the final points
                 ' are spliced in. getPolylineMaxCurveForSelectivity prefers it over
                 ' PolylineMaxCurve.
-                Me.MaxCurveSelectivity.AddRange(Me.MaxCurve.ToArray)
+                Me.MaxCurveSelectivity.AddRange(Me.MaxCurve.Select(Function(cp) cp.Clone()))
                 'normaly now the last point must be after 0.1 sec 
                 Me.MaxCurve.Reverse()
                 ' Splice the final points onto the settings curve. With the curve reversed, its
