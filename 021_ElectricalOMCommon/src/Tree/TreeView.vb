@@ -415,7 +415,7 @@ Public Class TreeView
         If Not Me.UnderCalc Then
             Dim node As System.Windows.Forms.TreeNode = MyBase.Nodes(idx)
             MyBase.Nodes.RemoveAt(idx)
-            If (Me.Nodes.Count < idx AndAlso Not Me.Nodes(idx).Name.StartsWith("Spare")) Then
+            If (Not node.Name.StartsWith("Spare")) Then
                 RaiseEvent NodeRemovedAt(node, idx)
             End If
             Me._remove_undo_preparations(node, idx)
