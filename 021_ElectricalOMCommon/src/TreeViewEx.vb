@@ -48,7 +48,7 @@ Public Class TreeViewEx
         MyBase.OnBeforeLabelEdit(e)
 
         Dim myNode As Tree.TreeNode = CType(e.Node, Tree.TreeNode)
-        If myNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB OrElse myNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.FC Then
+        If (Not e.CancelEdit) AndAlso (myNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB OrElse myNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.FC) Then
             If CType(e.Node, element).Description <> e.Node.Text Then
                 e.Node.Text = CType(e.Node, element).PlanPrefix
             End If
