@@ -37,7 +37,7 @@ Public Module USA_Functions
                 awg_par = mm2_to_awg_nominal(mm2, par)
                 awg = awg_par
                 Return (If(EqualSign, "=", "")) &
-                    (If(par > 1, par & "x", "")) & awg & If(with_suffix, If(mm2 >= 127, "kmil", "AWG"), "")
+                    (If(par > 1, par & "x", "")) & awg & If(with_suffix, If(AWGtomm2(awg) >= 127, "kmil", "AWG"), "")
             Else
                 ' Converted to the string "0".
                 Return 0
