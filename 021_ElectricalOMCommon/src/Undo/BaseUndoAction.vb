@@ -46,12 +46,13 @@ Namespace Undo
             ' found at that time.
             If _redo Is Nothing Then
                 _redo = Function()
-                            _undo_internal(_who, previous)
+                            Return _undo_internal(_who, previous)
                         End Function
             End If
             _who.Origin = _origin
             _who.Displacement = original_displacement
             _who.RaiseDrawConductor()
+            Return True
         End Function
 
     End Class
