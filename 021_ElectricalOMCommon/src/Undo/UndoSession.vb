@@ -23,6 +23,7 @@ Namespace Undo
             ' Actions are kept only between BeginUndo and EndUndo.
             If Me._transaction = True Then
                 Me._UndoActions.Push(UndoAction)
+                Me._RedoActions.Clear()
             End If
         End Sub
 
