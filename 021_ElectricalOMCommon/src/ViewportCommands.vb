@@ -188,11 +188,12 @@ Public Class ViewportCommands
 
         ' The dialog starts with shape 0 (rectangle) and scale 1.
         Dim dlg As New ViewportForm(pages, openPage, 0, 1.0, True)
-        If dlg.ShowDialog(_owner) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If dlg.ShowDialog(_owner) <> Windows.Forms.DialogResult.OK Then dlg.Dispose() : Exit Sub
         Dim srcPage As vdLayer = dlg.Page
-        If srcPage Is Nothing Then Exit Sub
         Dim shape As Integer = dlg.Shape
         Dim scale As Double = dlg.ViewScale
+        dlg.Dispose()
+        If srcPage Is Nothing Then Exit Sub
 
         Dim centre As gPoint = _pickCentre(srcPage, openPage)
         If centre Is Nothing Then Exit Sub
@@ -657,11 +658,13 @@ Public Class ViewportCommands
         Dim h As IViewportHost = _h
         Dim pages = h.ViewportPages()
         Dim dlg As New ViewportForm(pages, vp.SourceLayer(), vp.Shape, vp.ShownScale, False)
-        If dlg.ShowDialog(_owner) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If dlg.ShowDialog(_owner) <> Windows.Forms.DialogResult.OK Then dlg.Dispose() : Exit Sub
         Dim page As vdLayer = dlg.Page
+        Dim newScale As Double = dlg.ViewScale
+        dlg.Dispose()
         If page Is Nothing Then Exit Sub
         ' Nothing is done when the page is the same and the scale differs by less than 1e-7.
-        If page.Name = vp.SourcePage AndAlso Math.Abs(dlg.ViewScale - vp.ShownScale) < 0.0000001 Then Exit Sub
+        If page.Name = vp.SourcePage AndAlso Math.Abs(newScale - vp.ShownScale) < 0.0000001 Then Exit Sub
         Dim centre As gPoint = Nothing
         ' A new centre is asked for only when the page changes. Otherwise the current SourceCentre
         ' stays.
@@ -677,7 +680,7 @@ Public Class ViewportCommands
                 vp.SourcePageKey = h.ViewportPageKey(page)
                 vp.SourceCentre = centre
             End If
-            vp.ShownScale = dlg.ViewScale
+            vp.ShownScale = newScale
             CType(vp, vdShape).Update()
             vp.Invalidate()
         Finally
