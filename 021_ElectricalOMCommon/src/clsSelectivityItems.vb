@@ -258,8 +258,8 @@ End Class
         LVSupply
     End Enum
     ''' <summary>
-    ''' GridType is read-only, so this field is the only way to set it. getDefault sets it, and the
-    ''' Clone property loop does not copy it.
+    ''' GridType is read-only, so this field is the only way to set it. getDefault and Clone set
+    ''' it; the Clone property loop does not copy it.
     ''' </summary>
     Public _gridType As EnumGridType
     Public ReadOnly Property GridType() As EnumGridType
@@ -272,6 +272,7 @@ End Class
     End Sub
     Public Overrides Function Clone() As SelectivityItem
         Dim _new As New SelectivityItemGrid
+        _new._gridType = Me._gridType
 
         For Each p As Reflection.PropertyInfo In Me.GetType.GetProperties
             If p.CanRead AndAlso p.CanWrite Then
@@ -408,6 +409,7 @@ End Class
 
     Public Overrides Function Clone() As SelectivityItem
         Dim _new As New SelectivityItemTransformer
+        _new.Type = Me.Type
 
         For Each p As Reflection.PropertyInfo In Me.GetType.GetProperties
             If p.CanRead AndAlso p.CanWrite Then
