@@ -313,7 +313,7 @@ Partial Public Class db
         Dim R1_1ph_TC_20 = db.R1_1ph / (1 + (db.NORMAL_TEMP_S1 - 20) * db.cable_element_temp_factor)
         Dim Y_fault_max = 1 / New MathNet.Numerics.Complex32(R1_TC_20 + db.Re_circuit_max, (db.X1 + db.Xe_circuit_max) * FreqXMultiplier)
         Dim Y_fault_phph_max = 1 / New MathNet.Numerics.Complex32(db.R1 + db.Re_circuit_phph_max, (db.X1 + db.Xe_circuit_phph_max) * FreqXMultiplier)
-        Dim Y_fault_1PH_max = 1 / New MathNet.Numerics.Complex32(R1_1ph_TC_20 + db.Re_circuit_1ph_max, (db.X1 + db.Xe_circuit_1ph_max) * FreqXMultiplier)
+        Dim Y_fault_1PH_max = 1 / New MathNet.Numerics.Complex32(R1_1ph_TC_20 + db.Re_circuit_1ph_max, (db.X1_1ph + db.Xe_circuit_1ph_max) * FreqXMultiplier)
         Dim alf = db.LengthFactor
         ' The minimum-fault cases count the conductor resistance twice, scaled by LengthFactor,
         ' while the maximum cases count it once.
@@ -515,7 +515,7 @@ Partial Public Class db
 
 
             Dim R_earth_series = n.Re_earth + 2 * Raa_max
-            Dim X_earth_series = n.Xe_earth + 2 * Raa_max
+            Dim X_earth_series = n.Xe_earth + 2 * Xaa
             Dim Ze_earth = Math.Sqrt(R_earth_series * R_earth_series + X_earth_series * X_earth_series)
             n.IpnLimited = ie * n.VoltsPhase / (Ze_earth * 1000)
         End If
