@@ -144,6 +144,7 @@ Partial Public Class db
                 ElseIf child.Nodes.Count = 1 Then
                     If Not CType(child.Nodes(0), element).InverterLoad AndAlso
                    CType(child.Nodes(0), element).kind <> "1000" Then
+                        all_are_final_loads = False
                     End If
                 End If
             End If
