@@ -653,11 +653,11 @@ Partial Public Class db
         End Sub
 
         Public Function CheckPhaseMisMatchTillIndex(db As db, index As Integer, type As Integer) As Boolean
-            For i = 0 To _way_rules.Count - 1
+            For i = 0 To Math.Min(index, _way_rules.Count - 1)
                 If db.Nodes.Count > i Then
                     Dim n As element = db.Nodes(i)
                     If Me._way_rules(i).WayType <> n.type Then
-                        Return False
+                        Return True
                     End If
                 End If
             Next
