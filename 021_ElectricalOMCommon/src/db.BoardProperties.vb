@@ -33,7 +33,10 @@ Partial Public Class db
             If tree_view IsNot Nothing Then
                 tree_view._RaiseNeedsBeginUndo("Hide OL", False, undoLevel)
                 Dim active_main As Object = Functions._ActiveMain()
-                If active_main Is Nothing Then Exit Property
+                If active_main Is Nothing Then
+                    tree_view._RaiseNeedsEndUndo(undoLevel)
+                    Exit Property
+                End If
                 ' The old value goes on the undo stack before the field changes, inside the
                 ' Begin/End undo group.
                 _add_undo_item(New ProperyUndoAction(Me, "HideOL", _HideOL))
@@ -60,7 +63,10 @@ Partial Public Class db
             If tree_view IsNot Nothing Then
                 tree_view._RaiseNeedsBeginUndo("Hide Voltage", False, undoLevel)
                 Dim active_main As Object = Functions._ActiveMain()
-                If active_main Is Nothing Then Exit Property
+                If active_main Is Nothing Then
+                    tree_view._RaiseNeedsEndUndo(undoLevel)
+                    Exit Property
+                End If
                 _add_undo_item(New ProperyUndoAction(Me, "HideVoltage", _HideOL))
                 _HideOL = value
                 Tag.GeneralDescription()
@@ -166,7 +172,7 @@ Partial Public Class db
             Return _HideConductor
         ElseIf TypeOf Parent Is db Then
             Dim d As db = Parent
-            Return (Not d.HideConductor AndAlso d.HideConductor)
+            Return (Not d.HideConductor AndAlso _HideConductor)
         End If
     End Function
 
