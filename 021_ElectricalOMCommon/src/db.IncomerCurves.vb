@@ -201,7 +201,7 @@ Partial Public Class db
         Set(value As Integer)
             If value = _ParallelProtectionIncomer Then Exit Property
 
-            _add_undo_item(New Tree.ProperyUndoAction(Me, "ParallelProtectionIncomer", ParallelProtectionIncomer))
+            _add_undo_item(New Tree.ProperyUndoAction(Me, "ParallelProtectionIncomer", _ParallelProtectionIncomer))
             _ParallelProtectionIncomer = value
             If Not Tag Is Nothing AndAlso Not TreeView Is Nothing And Not _no_events() Then
                 ' While CPD raising is suspended, the handler is not called. A flag is left so the
