@@ -114,12 +114,12 @@ Partial Public Class db
         Get
             Dim s As String = ""
             With Me
-                ' Parent must be a supply or a db. For a db the result reads like "DB1 (Way:
+                ' Parent is a supply or a db, else the result is empty. For a db it reads like "DB1 (Way:
                 ' 3/L1)". Three-phase boards show L1L2L3, and single-phase boards take the phase
                 ' from their colour: Sienna is L1, Black L2, Gray L3.
                 If TypeOf (.Parent) Is supply Then
                     s = CType(.Parent, supply).Text
-                Else
+                ElseIf TypeOf (.Parent) Is db Then
                     s = CType(.Parent, db).Description
                     s &= " (Way: " & .next_way
                     If .type = 3 Then
@@ -319,13 +319,14 @@ Partial Public Class db
                 descr &= "  /  " & located_descr & parentSupply.PremisesSettings.PremisesTypeDescription
             End If
             Return descr
-        Else
+        ElseIf TypeOf Parent Is db Then
             Dim descr As String = CType(Parent, db).Description & " / " & WaysPosition & " " & getProtectionDescriptionAll(True, False)
             If CType(Parent, db).PremisesSettings IsNot Nothing Then
                 descr &= "  /  " & located_descr & CType(Parent, db).PremisesSettings.PremisesTypeDescription
             End If
             Return descr
         End If
+        Return ""
     End Function
     ''' <summary>
     ''' Matches the properties in all parralell switch board nodes
