@@ -353,9 +353,11 @@ Partial Public Class db
             End If
             out += "Isolator/Disconnector " & isolating_switch_type & " " & isolating_switch_ampare & "A"
         Else
-            ' With no CPD text this still starts with line breaks.
+            ' With no CPD text this starts without line breaks.
             If useIncomerEarth Or useIncomerSC Then
-                If two_lines Then
+                If out.Length = 0 Then
+                    out += "Άφιξη: "
+                ElseIf two_lines Then
                     out += vbCrLf & vbCrLf & "Άφιξη: "
                 Else
                     out += vbCrLf & "Άφιξη: "
