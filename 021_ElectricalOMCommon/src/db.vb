@@ -173,15 +173,15 @@ Partial Public Class db
     End Property
 
     ''' <summary>
-    ''' The first db child decides the result: a busbar section recurses into its own children,
-    ''' and any other db gives False. Children that are not db are skipped, and a node with no
-    ''' db children gives True.
+    ''' Every db child is checked: a busbar section recurses into its own children and gives
+    ''' False if that does, and any other db gives False. Children that are not db are skipped,
+    ''' and a node with no db children gives True.
     ''' </summary>
     Public Shared Function IsOnlyFinalLoadsBTS(ByVal BTS As db) As Boolean
         For Each node As element In BTS.Nodes
             If TypeOf node Is db Then
                 If CType(node, db).BusBarTrunkingSection Then
-                    Return IsOnlyFinalLoadsBTS(CType(node, db))
+                    If Not IsOnlyFinalLoadsBTS(CType(node, db)) Then Return False
                 Else
                     Return False
                 End If
