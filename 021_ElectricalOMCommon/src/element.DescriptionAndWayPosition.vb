@@ -218,20 +218,27 @@ Partial Public Class element
 						Dim main As Object = ___main
 						If main IsNot Nothing Then
 							Dim undo As Object = main.BeginUndo("Board custom way labels", False)
-							' The current custom position is recorded before it is overwritten so
-							' that undo restores it.
-							_add_undo_item(New Tree.ProperyUndoAction(Me, "EditWaysPosition", EditWaysPosition))
-							SetWayPossitionLabel(value, Me, board)
-							main.EndUndo(undo)
+							Try
+								' The current custom position is recorded before it is overwritten so
+								' that undo restores it.
+								_add_undo_item(New Tree.ProperyUndoAction(Me, "EditWaysPosition", EditWaysPosition))
+								SetWayPossitionLabel(value, Me, board)
+							Finally
+								main.EndUndo(undo)
+							End Try
 							' The way label refresh is wrapped in BeginUpdate/EndUpdate so the
 							' tree repaints once.
 							main.TreeView1.BeginUpdate()
-							main.UpdateWayLabels(board)
-							main.TreeView1.EndUpdate()
+							Try
+								main.UpdateWayLabels(board)
+							Finally
+								main.TreeView1.EndUpdate()
+							End Try
 							main._schematics_control.ActiveDoc.Redraw(True)
 						End If
 					End If
 				Catch ex As Exception
+					Throw
 				End Try
 			End If
 		End Set
