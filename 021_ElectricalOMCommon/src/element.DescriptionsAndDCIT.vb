@@ -31,8 +31,8 @@ Partial Public Class element
             Dim IL1_sp = parent_db.Load_L1_NotCorrected_sp
             Dim IL2_sp = parent_db.Load_L2_NotCorrected_sp
             Dim IL3_sp = parent_db.Load_L3_NotCorrected_sp
-            Dim VA_ph_ph = 1000 * IL1_sp * Math.Sqrt(1 - parent_db.PF_L1 * parent_db.PF_L1) + IL2_sp * Math.Sqrt(1 - parent_db.PF_L2 * parent_db.PF_L2) + IL3_sp * Math.Sqrt(1 - parent_db.PF_L3 * parent_db.PF_L3)
-            Dim W_ph_ph = 1000 * IL1_sp * parent_db.PF_L1 + IL2_sp * parent_db.PF_L2 + IL3_sp * parent_db.PF_L3
+            Dim VA_ph_ph = 1000 * (IL1_sp * Math.Sqrt(1 - parent_db.PF_L1 * parent_db.PF_L1) + IL2_sp * Math.Sqrt(1 - parent_db.PF_L2 * parent_db.PF_L2) + IL3_sp * Math.Sqrt(1 - parent_db.PF_L3 * parent_db.PF_L3))
+            Dim W_ph_ph = 1000 * (IL1_sp * parent_db.PF_L1 + IL2_sp * parent_db.PF_L2 + IL3_sp * parent_db.PF_L3)
 
             Dim W = W_ph_ph
             ' pf is the target factor. W 8000 at pf 0.8 gives VA 10000, so the reactive part
