@@ -331,10 +331,10 @@ Partial Public Class element
         Dim ss = " (Way " & Math.Ceiling(next_way - 0.1) & ")"
         Dim element As element = Me
 
-        Dim supplyText As String
+        Dim supplyText As String = ""
         If TypeOf element.ParentForSchedules() Is db Then
             supplyText = CType(element.ParentForSchedules(), db).Description & ss
-        Else
+        ElseIf element.ParentForSchedules() IsNot Nothing Then
             supplyText = element.ParentForSchedules().Text
         End If
 
