@@ -295,7 +295,7 @@ Partial Public Class element
                         ' "12.3kA".
                         Return _rv & " " & vbCrLf & If(CoreRegulation = EnumCoreRegulation.NEC_USA, "Amps: ", "Ib: ") & _IB & " " & _C_Isc & myRound(maxIsc / 1000, 1) & "kA"
                     ElseIf CType(Me, db)._isSplitDB Then
-                        Return _rv & vbCrLf & If(CoreRegulation = EnumCoreRegulation.NEC_USA, "Amps: ", "Ib: ") & "/" & _C_Isc & myRound(maxIsc / 1000, 1) & "kA"
+                        Return _rv & vbCrLf & If(CoreRegulation = EnumCoreRegulation.NEC_USA, "Amps: ", "Ib: ") & _IB & "/" & _C_Isc & myRound(maxIsc / 1000, 1) & "kA"
                     ElseIf CType(Me, db).IsTails Then
                         Return _rv & vbCrLf & If(CoreRegulation = EnumCoreRegulation.NEC_USA, "Amps:", "Ib:") & _IB & "/" & _C_Isc & myRound(maxIsc / 1000, 1) & "kA" & "/VD:" & VD_TOTAL_REPORT & "%"
                     ElseIf CType(Me, db).isSwitchboard AndAlso Me.Nodes.Count < 2 Then
@@ -623,7 +623,7 @@ Partial Public Class element
         Get
             Dim _rv As String
             If _PlanPrefix Is Nothing OrElse _PlanPrefix.Length = 0 Then
-                _rv = _Description
+                _rv = If(_Description, "")
             Else
                 _rv = _PlanPrefix
             End If
