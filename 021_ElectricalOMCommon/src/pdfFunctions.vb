@@ -23,7 +23,8 @@ Public Module pdfFunctions
     Public Function AcrobatIsInstalled_obs() As Boolean
         Try
             ' A subkey name containing "reader" in any case counts as installed.
-            Dim KeyAdbe As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("ADOBE")
+            Using KeySoft As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE")
+            Using KeyAdbe As RegistryKey = KeySoft.OpenSubKey("ADOBE")
             If KeyAdbe IsNot Nothing Then
                 Dim KidsAdbe() As String = KeyAdbe.GetSubKeyNames
 
@@ -33,9 +34,11 @@ Public Module pdfFunctions
 
                 If Array.IndexOf(KeyAdbe.GetSubKeyNames, "Acrobat Reader") <> -1 Then Return True
             End If
+            End Using
 
             ' Try for 64 bit
-            KeyAdbe = Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("WOW6432Node").OpenSubKey("ADOBE")
+            Using KeyWow As RegistryKey = KeySoft.OpenSubKey("WOW6432Node")
+            Using KeyAdbe As RegistryKey = If(KeyWow Is Nothing, Nothing, KeyWow.OpenSubKey("ADOBE"))
             If KeyAdbe IsNot Nothing Then
                 Dim KidsAdbe() As String = KeyAdbe.GetSubKeyNames
                 For Each KeyKid As String In KidsAdbe
@@ -44,6 +47,9 @@ Public Module pdfFunctions
 
                 If Array.IndexOf(KeyAdbe.GetSubKeyNames, "Acrobat Reader") <> -1 Then Return True
             End If
+            End Using
+            End Using
+            End Using
 
         Catch ex As Exception
             ' Any registry error is shown to the user and the result is False.
