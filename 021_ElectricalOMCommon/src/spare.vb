@@ -328,7 +328,7 @@ Imports ElectricalOMCommon.Tree
                 End If
             Else
                 If _occupied_by_switchboard Then
-                    If _switchboard Is Nothing Then
+                    If _switchboard Is Nothing OrElse Switchboard.Treenode Is Nothing Then
                         ' An occupied way with no board set yields an empty prefix.
                         Return ""
                     Else
