@@ -547,6 +547,7 @@ Partial Public Class supply
         Dim ipn_valtage_adjusted As Object
         If UseHVProtection Then
             If HVProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse AndAlso HVParallelProtection > 1 Then
+                ipn_valtage_adjusted = HVProtectionDeviceIn.Rating
                 Return Math.Round(ipn_valtage_adjusted * HVParallelProtection * HVParallelProtectionDerating, 2) * GetHVtoLVVoltageMultipier
             ElseIf hvdevice IsNot Nothing Then
                 Return Math.Round(hvdevice.getIr(settings, False, False) * GetHVtoLVVoltageMultipier, 2)
@@ -869,7 +870,7 @@ Partial Public Class supply
             ElseIf VoltDropSetting = 1 Then
                 Return "Private supply: Lighting 6%"
             Else
-                Return "User defined: " & max_valtage_drop & "%"
+                Return "User defined: " & _max_valtage_drop_lights & "%"
             End If
 
         Else
@@ -878,7 +879,7 @@ Partial Public Class supply
             ElseIf VoltDropSetting = 1 Then
                 Return "Ιδιοτική παροχή: Φωτισμός 6%"
             Else
-                Return "Καθορισμένο: " & max_valtage_drop & "%"
+                Return "Καθορισμένο: " & _max_valtage_drop_lights & "%"
             End If
         End If
     End Function
