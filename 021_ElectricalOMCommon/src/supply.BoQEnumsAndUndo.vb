@@ -205,8 +205,8 @@ Partial Public Class supply
         Public DischargeVolts As Double = 240
 
         ''' <summary>
-        ''' Only properties with both a getter and a setter are copied. Public fields such as
-        ''' DischargeVolts keep their defaults in the clone.
+        ''' Properties with both a getter and a setter are copied, along with the public
+        ''' DischargeVolts field.
         ''' </summary>
         Public Function Clone() As BateryIsc
 
@@ -217,6 +217,7 @@ Partial Public Class supply
                     _clone.GetType.GetProperty(prop.Name).SetValue(_clone, prop.GetValue(Me, Nothing), Nothing)
                 End If
             Next
+            _clone.DischargeVolts = Me.DischargeVolts
 
             Return _clone
 
