@@ -39,7 +39,7 @@ Partial Class ASNZS_CircuitEditor
         '
         Me.ComboBoxLoadType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBoxLoadType.FormattingEnabled = True
-        Me.ComboBoxLoadType.Location = New System.Drawing.Point(12, 12)
+        Me.ComboBoxLoadType.Location = New System.Drawing.Point(108, 12)
         Me.ComboBoxLoadType.Name = "ComboBoxLoadType"
         Me.ComboBoxLoadType.Size = New System.Drawing.Size(344, 21)
         Me.ComboBoxLoadType.TabIndex = 0
