@@ -357,7 +357,9 @@ Public NotInheritable Class AboutBox
         If GlobalData.IndiaVersion Then
             ' Draws over the logo image 28 px left of centre and 15 px below it. For a 256x145 box
             ' that is (100, 87.5).
-            e.Graphics.DrawString("INDIA NEC", New Font("Arial", 8, FontStyle.Bold), Brushes.White, New PointF(CSng(LogoPictureBox.Width / 2 - 28), CSng(LogoPictureBox.Height / 2 + 15)))
+            Using indiaFont As New Font("Arial", 8, FontStyle.Bold)
+                e.Graphics.DrawString("INDIA NEC", indiaFont, Brushes.White, New PointF(CSng(LogoPictureBox.Width / 2 - 28), CSng(LogoPictureBox.Height / 2 + 15)))
+            End Using
         End If
     End Sub
 End Class
