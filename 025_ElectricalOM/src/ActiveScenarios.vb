@@ -90,8 +90,8 @@ Public Class ActiveScenarios
             For Each el As ElectricalOMCommon.element In db.Nodes
                 If el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.TypeFC Then
                     With CType(el, ElectricalOMCommon.element)
-                        ' Only circuits that are both spare and PFC are skipped here.
-                        If Not (.TypeElement.IsSpare AndAlso .TypeElement.IsPFC) Then
+                        ' Circuits that are spare or PFC are skipped here, as in the final circuit grid.
+                        If Not (.TypeElement.IsPFC Or .TypeElement.IsSpare) Then
                             If a.ElementsActiveState.ContainsKey(.Name) Then
                                 a.ElementsActiveState.Item(.Name) = .IsActiveSaved
                             Else
