@@ -43,6 +43,7 @@ Public Class AdditionalCircuitComponents
                 dg.Rows(dg.Rows.Count - 1).Selected = True
             End If
         Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, "Insert", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
