@@ -46,8 +46,8 @@ Public Class ArcFlashCapacitorCalculationsDialog
                 TextBoxArc.Text = Math.Round(Math.Round(res(3), 4), 4)
             End If
 
-            ' A C box that fails to parse leaves C at 0, so the results are zeroed too.
-            If C = 0 Then
+            ' A C or Vp box that fails to parse, or holds a value that is not positive, zeroes the results too.
+            If C <= 0 OrElse V <= 0 Then
                 TextBoxE.Text = 0
                 TextBoxRe.Text = 0
                 TextBoxRl.Text = 0
