@@ -26,6 +26,7 @@ Public Class ArcFlashDC_StrokeMethod
       Me.TextBoxExD.Text = f.Res
       ValidateText(Me.TextBoxExD)
     End If
+    f.Dispose()
   End Sub
   Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
     Dim f As New IEEE2018_ConductorGap
@@ -38,6 +39,7 @@ Public Class ArcFlashDC_StrokeMethod
         ValidateText(Me.TextBoxExG)
       End If
     End If
+    f.Dispose()
   End Sub
   Public Sub Save()
     Arc.MaxReactionTime = TextBoxExMaxReactionTime.Text
@@ -49,7 +51,7 @@ Public Class ArcFlashDC_StrokeMethod
   Public Sub Calc()
     With Arc
       .MaxReactionTime = TextBoxExMaxReactionTime.Text
-      .EquipmentType = Me.ComboBoxEnclosureType.SelectedIndex
+      .BoxSizeDC = Me.ComboBoxEnclosureType.SelectedIndex
       .DistancePerson = TextBoxExD.Text
       .G = TextBoxExG.Text
       Dim s As String = ""
@@ -129,8 +131,15 @@ Public Class ArcFlashDC_StrokeMethod
     ' The GUID gives each export its own file name in the reporting directory.
     Dim fn = ElectricalOMCommon.Directories.Dir.Reporting.ToString & getGUID(False) & ".pdf"
     Dim rpt As New ArcFlashPPECategories
-    rpt.XrPageInfo1.Visible = False
-    rpt.ExportToPdf(fn, Nothing)
+    Try
+      rpt.XrPageInfo1.Visible = False
+      rpt.ExportToPdf(fn, Nothing)
+    Catch
+      Me.Cursor = Cursors.Default
+      Throw
+    Finally
+      rpt.Dispose()
+    End Try
     Dim r As New ReportViewerPdf
     r._allowprint = True
     r.reportFile = pdfFunctions.EncryptPDF(fn, r._allowprint, True)
