@@ -66,9 +66,10 @@ Public Class ArcFlashIEEE2002
     Private Sub PictureBox2_Click(sender As Object, e As EventArgs) Handles PictureBox2.Click
         Me.Cursor = Cursors.WaitCursor
         Dim file As String = Directories.Dir.Reporting.ToString & getGUID() & ".pdf"
-        Dim report As New ArcFlashPPECategories
-        report.XrPageInfo1.Visible = False
-        report.ExportToPdf(file)
+        Using report As New ArcFlashPPECategories
+            report.XrPageInfo1.Visible = False
+            report.ExportToPdf(file)
+        End Using
 
         Dim a As New ReportViewerPdf
         a._allowprint = True
