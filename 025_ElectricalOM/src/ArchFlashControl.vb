@@ -149,13 +149,16 @@ Public Class ArchFlashControl
 
         If CheckBoxOverwriteParameters.Checked Then
 
-            ' With overwrite on, the time box feeds both t and t_Min. CType throws on non-numeric
-            ' text, which ValidateText restores on Leave or Enter.
-            Arc.t = TextBoxExt.Text
-            Arc.t_Min = TextBoxExt.Text
+            ' With overwrite on, the time box feeds both t and t_Min. Non-numeric text keeps the
+            ' stored value, and ValidateText restores the box on Leave or Enter.
+            Dim value As Double
+            If Double.TryParse(TextBoxExt.Text, value) Then
+                Arc.t = value
+                Arc.t_Min = value
+            End If
 
-            Arc.Isc = CType(TextBoxExIbf.Text, Double)
-            Arc.V = CType(TextBoxV.Text, Double)
+            If Double.TryParse(TextBoxExIbf.Text, value) Then Arc.Isc = value
+            If Double.TryParse(TextBoxV.Text, value) Then Arc.V = value
         Else
             ' Without overwrite, voltage, current and time are recomputed from the system data.
             Arc.SetCalcParameters()
@@ -185,7 +188,9 @@ Public Class ArchFlashControl
 
         ' Gauge and diagram read the results, so they must follow the method's Calc.
         ArcFlashInsidentEnergyGauge1.setValue(Arc._cal_calculated)
+        Dim oldImage As Image = PictureBox1.Image
         PictureBox1.Image = CreateBoundaryDiagramV2(Arc, _main)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
     End Sub
 
@@ -1050,6 +1055,7 @@ Public Class ArchFlashControl
             arcgauge.Dispose()
 
             arcrow.Diagram = ElectricalOMCommon.Functions.ImageToByte(img, System.Drawing.Imaging.ImageFormat.Jpeg)
+            img.Dispose()
 
             Dim no As TreeNode = Nothing
 
