@@ -19,7 +19,7 @@ Public Class BTSNumbering
     End Sub
 
     Sub Sample()
-        LabelSample.Text = TextBoxEx1.Text & "-" & TextBoxEx2.Text & "0" & NumericUpDown1.Value
+        LabelSample.Text = TextBoxEx1.Text & "-" & TextBoxEx2.Text & If(CInt(NumericUpDown1.Value).ToString.Length <= 1, "0", "") & CInt(NumericUpDown1.Value)
     End Sub
 
     Private Sub TextBoxEx1_TextChanged(sender As Object, e As EventArgs) Handles TextBoxEx1.TextChanged
