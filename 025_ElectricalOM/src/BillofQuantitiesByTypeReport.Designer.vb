@@ -566,7 +566,7 @@ Public Class BillofQuantitiesByTypeReport
         Me.XrTableCell7.StylePriority.UseFont = False
         Me.XrTableCell7.StylePriority.UseTextAlignment = False
         XrSummary2.IgnoreNullValues = True
-        XrSummary2.Running = [DevExpress].XtraReports.UI.SummaryRunning.Page
+        XrSummary2.Running = [DevExpress].XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell7.Summary = XrSummary2
         Me.XrTableCell7.TextAlignment = [DevExpress].XtraPrinting.TextAlignment.MiddleRight
         Me.XrTableCell7.Weight = 0.468384074941452R
@@ -605,7 +605,7 @@ Public Class BillofQuantitiesByTypeReport
         Me.GroupHeaderBand1.HeightF = 47.8864!
         Me.GroupHeaderBand1.KeepTogether = True
         Me.GroupHeaderBand1.Name = "GroupHeaderBand1"
-        Me.GroupHeaderBand1.PageBreak = [DevExpress].XtraReports.UI.PageBreak.AfterBand
+        Me.GroupHeaderBand1.PageBreak = [DevExpress].XtraReports.UI.PageBreak.BeforeBandExceptFirstEntry
         Me.GroupHeaderBand1.RepeatEveryPage = True
         '
         'XrLabel11
