@@ -1,9 +1,13 @@
 ''' <summary>
 ''' Callers read RadioButtonPeak and RadioButtonRMS after ShowDialog; neither starts checked, so OK
-''' can return with both unchecked.
+''' only returns once one of them is chosen.
 ''' </summary>
 Public Class BoardFaultRatingTypeDialog
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
+        If Not RadioButtonPeak.Checked AndAlso Not RadioButtonRMS.Checked Then
+            MessageBox.Show("Please choose a rating type.", "Info", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
         ' Set before Close so callers see OK; a plain Close reports Cancel.
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
