@@ -339,7 +339,7 @@ Module BoqFolderExporter
                     _set(total, 1, 3 + 2 * p, "QTY")
                     _set(total, 1, 4 + 2 * p, "TOTAL QTY")
                 Next
-                Dim tr As Integer = 3
+                Dim tr As Integer = 2
                 Dim lastCat As String = Nothing
                 For Each o As BoqOrderedItem In ordered
                     _write_item_columns(total, tr, o, lastCat)
