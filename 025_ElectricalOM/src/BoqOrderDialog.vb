@@ -7,6 +7,7 @@ Friend Class BoqOrderDialog
     Private ReadOnly _category As New ComboBox() With {.DropDownStyle = ComboBoxStyle.DropDown}
     Private _filling As Boolean
     Private _base As List(Of BoqSavedOrderEntry)
+    Private _bold As Font
 
     ''' <summary>The saved order merged with the edits made in the dialog.</summary>
     Public ReadOnly Property SavedOrder As List(Of BoqSavedOrderEntry)
@@ -123,6 +124,10 @@ Friend Class BoqOrderDialog
                                                If Not _filling AndAlso _grid.CurrentRow IsNot Nothing Then _category.Text = _rows(_grid.CurrentRow.Index).Category
                                            End Sub
 
+        AddHandler Me.Disposed, Sub()
+                                    If _bold IsNot Nothing Then _bold.Dispose()
+                                End Sub
+
         _fill(New List(Of BoqOrderedItem)())
     End Sub
 
@@ -161,7 +166,8 @@ Friend Class BoqOrderDialog
                 ' The category is shown only on the first row of each run, in bold; the
                 ' comparison here is case-sensitive.
                 Dim r As Integer = _grid.Rows.Add(New Object() {If(String.Equals(o.Category, prev, StringComparison.Ordinal), "", o.Category), o.Item.Description, o.Item.PartNo, o.Item.Section, _size_text(o.Item)})
-                If Not String.Equals(o.Category, prev, StringComparison.Ordinal) Then _grid.Rows(r).Cells(0).Style.Font = New Font(_grid.Font, FontStyle.Bold)
+                If _bold Is Nothing Then _bold = New Font(_grid.Font, FontStyle.Bold)
+                If Not String.Equals(o.Category, prev, StringComparison.Ordinal) Then _grid.Rows(r).Cells(0).Style.Font = _bold
                 prev = o.Category
             Next o
 
