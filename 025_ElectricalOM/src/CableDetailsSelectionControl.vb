@@ -99,9 +99,13 @@ Public Class CableDetailsSelectionControl
                 If TypeOf sender Is ComboBox Then
                     sender.SelectedIndex = 0
                 ElseIf TypeOf sender Is RadioButton Then
-                    ' Only Cu's CheckedChanged is handled, so flipping it restores the previous
-                    ' material.
-                    sender.Checked = Not sender.Checked
+                    ' Only Cu's CheckedChanged is handled. Checking the other button restores the
+                    ' previous material, and unchecks this one.
+                    If RadioButtonCu.Checked Then
+                        RadioButtonAl.Checked = True
+                    Else
+                        RadioButtonCu.Checked = True
+                    End If
                 End If
 
             End If
