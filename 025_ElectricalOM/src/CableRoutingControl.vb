@@ -123,9 +123,12 @@ Public Class CableRoutingControl
             Else
                 f.TextBoxSectionName.Text = "Section"
             End If
-            ' NumericUpDown rejects values outside its Minimum and Maximum, so the stored length
-            ' must lie within that range.
-            f.NumericUpDownLength.Value = dg.Rows(e.RowIndex).Cells(2).Value
+            ' NumericUpDown rejects values outside its Minimum and Maximum, so the range is
+            ' widened to take the stored length.
+            Dim _len As Decimal = CDec(dg.Rows(e.RowIndex).Cells(2).Value)
+            If _len < f.NumericUpDownLength.Minimum Then f.NumericUpDownLength.Minimum = _len
+            If _len > f.NumericUpDownLength.Maximum Then f.NumericUpDownLength.Maximum = _len
+            f.NumericUpDownLength.Value = _len
             f.TextBoxDescription.Text = dg.Rows(e.RowIndex).Cells(4).Value
             f.TextBoxPrefix.Text = dg.Rows(e.RowIndex).Cells(5).Value
             If f.ShowDialog(Me) = DialogResult.OK Then
@@ -192,7 +195,7 @@ Public Class CableRoutingControl
             For i As Integer = 0 To dg.ColumnCount - 1
                 ' Every column is copied as text in column order, feet included, so Paste can add
                 ' the list back as-is.
-                sl.Add(r.Cells(i).Value.ToString)
+                sl.Add(Convert.ToString(r.Cells(i).Value))
             Next
             l.Add(sl)
         Next
