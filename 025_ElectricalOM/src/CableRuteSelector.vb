@@ -71,7 +71,7 @@ Public Class CableRuteSelector
         End If
         For Each el As XElement In xdoc.Root.Elements
             ' Presets without a csa attribute are shown for every cross-section.
-            If el.Attribute("csa") Is Nothing OrElse CDbl(el.Attribute("csa").Value) = csa Then
+            If el.Attribute("csa") Is Nothing OrElse Double.Parse(el.Attribute("csa").Value, System.Globalization.CultureInfo.InvariantCulture) = csa Then
                 ComboBoxSaved.Items.Add(New CableRouteSection With {.x = el})
             End If
         Next
@@ -107,7 +107,7 @@ Public Class CableRuteSelector
                 TextBoxPrefix.Text = cb.x.Attribute("prefix").Value
                 ' The designer limits this control to 0 to 10000. A stored length outside that
                 ' range throws and lands in the catch.
-                NumericUpDownLength.Value = CDec(cb.x.Attribute("Length").Value)
+                NumericUpDownLength.Value = Decimal.Parse(cb.x.Attribute("Length").Value, System.Globalization.CultureInfo.InvariantCulture)
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
@@ -119,7 +119,11 @@ Public Class CableRuteSelector
         sfd.Filter = "ElectricalOM data file|*.eomdat"
         sfd.FileName = "CableSectionTypes_Export.eomdat"
         If sfd.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-            File.Copy(ElectricalOMCommon.GlobalData.CableRouteSections_File, sfd.FileName, True)
+            If File.Exists(ElectricalOMCommon.GlobalData.CableRouteSections_File) Then
+                File.Copy(ElectricalOMCommon.GlobalData.CableRouteSections_File, sfd.FileName, True)
+            Else
+                xdoc.Save(sfd.FileName)
+            End If
             MessageBox.Show("Export successfully!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
@@ -151,8 +155,8 @@ Public Class CableRuteSelector
                             Dim onlyay = True
                             For Each el As XElement In xdoc.Root.Elements
                                 ' An entry counts as a duplicate when both Name and csa match as
-                                ' strings. Every element on both sides needs both attributes.
-                                If el_ex.Attribute("Name").Value = el.Attribute("Name").Value AndAlso el_ex.Attribute("csa").Value = el.Attribute("csa").Value Then
+                                ' strings. Every element on both sides needs a Name attribute.
+                                If el_ex.Attribute("Name").Value = el.Attribute("Name").Value AndAlso el_ex.Attribute("csa")?.Value = el.Attribute("csa")?.Value Then
                                     onlyay = False
                                     Exit For
                                 End If
@@ -182,7 +186,7 @@ Public Class CableRuteSelector
                 IsLoad = False
                 ComboBoxSaved.Items.Clear()
                 For Each el As XElement In xdoc.Root.Elements
-                    If el.Attribute("csa") Is Nothing OrElse CDbl(el.Attribute("csa").Value) = csa Then
+                    If el.Attribute("csa") Is Nothing OrElse Double.Parse(el.Attribute("csa").Value, System.Globalization.CultureInfo.InvariantCulture) = csa Then
                         ComboBoxSaved.Items.Add(New CableRouteSection With {.x = el})
                     End If
                 Next
