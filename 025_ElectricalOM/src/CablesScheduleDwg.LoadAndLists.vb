@@ -207,6 +207,7 @@ Partial Public Class CablesScheduleDwg
             ' click handler acts on that one schedule. Both are cleared once their loop is done.
             If FromSchematicUpdateFoundDBs IsNot Nothing Then
                 For Each cgroup In FromSchematicUpdateFoundDBs
+                    ByPassMode = True
                     GroupToUpdate = cgroup
 
                     Dim _selected = _select_schedule_of_ref(cgroup.Name)
