@@ -206,7 +206,7 @@ Partial Public Class CablesScheduleDwg
             If ToolStripComboBoxMode.SelectedIndex = 1 AndAlso ComboBoxPanels.SelectedIndex <= 1 Then
                 visited.Clear()
                 Dim sel As New vdCollections.vdSelection
-                AddText("Distribution Circuit", CONST_RECORD_HEIGHT, sel)
+                AddText("Distribution Circuit", CONST_HEADER_HEIGHT, sel)
                 For Each el In elements
                     If el.DB Is Nothing Then Continue For
                     If CheckElement(el.DB, True) AndAlso visited.Contains(el.DB) = False Then
