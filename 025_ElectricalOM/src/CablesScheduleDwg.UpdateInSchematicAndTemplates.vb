@@ -140,7 +140,7 @@ Partial Public Class CablesScheduleDwg
 
             Dim _checklist As CheckedListBox = getActiveCheckList()
 
-            If figures_to_update.Count > 5 Then
+            If figures_to_update.Count >= 5 Then
                 If Not _layer Is Nothing Then
                     ' Only Update restores the checked lists from the stored header and column
                     ' strings. Replace keeps the user's current choices.
@@ -187,6 +187,8 @@ Partial Public Class CablesScheduleDwg
                                 Next
                             End If
                         End If
+                        _checklist.EndUpdate()
+                        CheckedListBox2.EndUpdate()
 
                     End If
 
