@@ -216,7 +216,7 @@ Public Class ChangeCPD
                 For i2 As Integer = 0 To Dbs.Count - 1
                     For Each n As element In Dbs(i2).Nodes
                         If (n.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Element Or
-                            n.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Device_In_SC) AndAlso n.kind < 1000 Then
+                            n.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Device_In_SC) AndAlso n.kind <= 1000 Then
                             AddRow(n, Dbs(i2))
                         End If
                     Next
@@ -362,6 +362,7 @@ Public Class ChangeCPD
             ' Only the grid changes here. Nothing is written to the element until OK.
             r.Cells(4).Value = getProtectionDescription(Selected)
         Next
+        isSave = "*"
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
