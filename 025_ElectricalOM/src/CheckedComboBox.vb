@@ -133,7 +133,7 @@ Public Class DatagridViewButtonHeaderCell
                 ' While the cell is not attached to a grid only the field changes; no event is
                 ' raised and nothing is repainted.
                 If DataGridView IsNot Nothing Then
-                    RaiseButtonCheckedChanged()
+                    OnButtonCheckedChanged(New DataGridViewButtonHeaderCellEventArgs(value))
                     DataGridView.InvalidateCell(Me)
                 End If
             End If
@@ -277,6 +277,7 @@ Public Class DatagridViewButtonHeaderCell
 
         '绘制文本
         graphics.DrawString(buttonText, Font, Brushes.Black, New PointF(_ButtonLocation.X + _ButtonSize.Width / 2 - theTextSize.Width / 2, _ButtonLocation.Y + theTextSize.Height / 2 + theTextSize.Height / 4))
+        Font.Dispose()
 
     End Sub
 
