@@ -286,7 +286,11 @@ Partial Public Class CircuitDetailsDataGrids
                         ' settings, type and element. Its result is applied to all boards in the
                         ' selection.
                         dialog.SpdEditor1.Init(DirectCast(SelectedElements.Item(0), ElectricalOMCommon.db).SPDSettings, DirectCast(SelectedElements.Item(0), ElectricalOMCommon.db).type, True, DirectCast(SelectedElements.Item(0), ElectricalOMCommon.db))
-                        dialog.ShowDialog(Me)
+                        If dialog.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then
+                            dialog.SpdEditor1._setting = Nothing
+                            dialog.Dispose()
+                            Exit Sub
+                        End If
 
                     End If
 
