@@ -296,6 +296,7 @@ Partial Public Class CircuitDetailsDataGrids
                         End If
                     End If
                 End If
+                profSel.Dispose()
             End If
 
             ' This is the column 5 path when a profile was chosen, otherwise the column 4 hours
@@ -363,6 +364,7 @@ Partial Public Class CircuitDetailsDataGrids
 
                 Me._main.Cursor = Cursors.Default
             End If
+            If SetValues IsNot Nothing Then SetValues.Dispose()
         End With
     End Sub
 
