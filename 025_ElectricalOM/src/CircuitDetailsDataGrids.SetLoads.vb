@@ -93,6 +93,7 @@ Partial Public Class CircuitDetailsDataGrids
                         End If
                     End If
                 End If
+                templateSelector.Dispose()
             ElseIf CircuitDetailsDataGridView.ColumnIndex = 15 Then
                 NewType = New ValueSelectorForCircuitDetails(ValueSelectorForCircuitDetails.ValueTypeEnum.BoardLoadType, Nothing)
             ElseIf CircuitDetailsDataGridView.ColumnIndex = ListButtonWidth Then
@@ -117,6 +118,7 @@ Partial Public Class CircuitDetailsDataGrids
                         If notesForm.ShowDialog(Me) = DialogResult.OK Then
                             NewNotes = notesForm.TextBox1.Text
                         End If
+                        notesForm.Dispose()
                     End If
                 End If
             ElseIf CircuitDetailsDataGridView.ColumnIndex = 20 Then
@@ -480,6 +482,10 @@ Partial Public Class CircuitDetailsDataGrids
                     System.Windows.Forms.MessageBox.Show("The predefined load is beyond the board editor's range. Not changed:" & vbCrLf & vbCrLf & String.Join(vbCrLf, DiversityNotChanged.Take(15)) & If(DiversityNotChanged.Count > 15, vbCrLf & "...", ""), "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
             End If
+            ' A cell's list probes the selector without showing it (DialogResult stays None) and
+            ' disposes it itself once it has read the entries.
+            If NewType IsNot Nothing AndAlso NewType.DialogResult <> DialogResult.None Then NewType.Dispose()
+            If DisplayOptions IsNot Nothing Then DisplayOptions.Dispose()
 
         End If
     End Sub
