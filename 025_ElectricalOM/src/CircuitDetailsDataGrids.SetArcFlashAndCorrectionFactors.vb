@@ -175,6 +175,7 @@ Partial Public Class CircuitDetailsDataGrids
                     _main._schematics_control._ptr_root._force_call_garbage_collector()
                     _main.Cursor = Cursors.Default
                 End If
+                If f IsNot Nothing Then f.Dispose()
             End With
         End If
 
@@ -479,6 +480,9 @@ Partial Public Class CircuitDetailsDataGrids
 
 
             End If
+            ' A cell's list probes the selector without showing it (DialogResult stays None) and
+            ' disposes it itself once it has read the entries.
+            If f IsNot Nothing AndAlso f.DialogResult <> DialogResult.None Then f.Dispose()
         End With
 
 
