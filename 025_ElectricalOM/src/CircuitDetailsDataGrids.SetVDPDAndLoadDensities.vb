@@ -126,6 +126,7 @@ Partial Public Class CircuitDetailsDataGrids
                 _main.Cursor = Cursors.Default
             End If
         End If
+        If form IsNot Nothing Then form.Dispose()
     End Sub
 
     Private Sub SetPDOtherButtonChecked(sender As Object, e As DataGridViewButtonHeaderCellEventArgs)
@@ -249,6 +250,10 @@ Partial Public Class CircuitDetailsDataGrids
                 _main.Cursor = Cursors.Default
             End If
         End If
+        ' A cell's list probes the selector without showing it (DialogResult stays None) and
+        ' disposes it itself once it has read the entries.
+        If form IsNot Nothing AndAlso form.DialogResult <> DialogResult.None Then form.Dispose()
+        If formTis IsNot Nothing Then formTis.Dispose()
     End Sub
 
     Private Sub SetLoadDensities(sender As Object, e As DataGridViewButtonHeaderCellEventArgs)
@@ -394,6 +399,7 @@ Partial Public Class CircuitDetailsDataGrids
                 _main._schematics_control._ptr_root._force_call_garbage_collector()
                 _main.Cursor = Cursors.Default
             End If
+            If formTemplate IsNot Nothing Then formTemplate.Dispose()
         End If
     End Sub
 
