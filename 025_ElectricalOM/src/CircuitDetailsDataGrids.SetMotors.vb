@@ -65,6 +65,7 @@ Partial Public Class CircuitDetailsDataGrids
                 ' step. It is closed before recalculation.
                 Dim _key As Integer = _main.BeginUndo("Motor circuits edit", True, False)
 
+                Try
                 For Each row As DataGridViewRow In DGV.SelectedRows
 
                     If row.Index >= 0 Then
@@ -140,6 +141,13 @@ Partial Public Class CircuitDetailsDataGrids
                         End If
                     End If
                 Next
+                Catch ex As Exception
+                    _main.EndUndo(_key)
+                    _main.__schematics_control._ptr_root.EnableLayout(_dis_layout)
+                    _main.__schematics_control._ptr_root.EnableRedraw(_dis_id, True)
+                    _main.Cursor = Cursors.Default
+                    Throw
+                End Try
 
                 _main.EndUndo(_key)
 
@@ -178,6 +186,9 @@ Partial Public Class CircuitDetailsDataGrids
 
                 _main.Cursor = Cursors.Default
             End If
+            ' A cell's list probes the selector without showing it (DialogResult stays None) and
+            ' disposes it itself once it has read the entries.
+            If Selector IsNot Nothing AndAlso Selector.DialogResult <> DialogResult.None Then Selector.Dispose()
         End If
     End Sub
 
