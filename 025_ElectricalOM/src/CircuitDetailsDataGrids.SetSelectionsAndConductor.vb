@@ -372,6 +372,7 @@ Partial Public Class CircuitDetailsDataGrids
 
 
         End If
+        f.Dispose()
 
     End Sub
 
@@ -619,6 +620,7 @@ Partial Public Class CircuitDetailsDataGrids
 
             End If
         End If
+        form.Dispose()
 
 
     End Sub
