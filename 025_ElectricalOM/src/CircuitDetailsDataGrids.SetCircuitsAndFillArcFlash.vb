@@ -187,6 +187,7 @@ Partial Public Class CircuitDetailsDataGrids
 
                 _main._schematics_control._ptr_root._force_call_garbage_collector()
             End If
+            pdselection.Dispose()
         End If
         ' Reached on every path, including no selection or a cancelled dialog.
         _main.Cursor = Cursors.Default
