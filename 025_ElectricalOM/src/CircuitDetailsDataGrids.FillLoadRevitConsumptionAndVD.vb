@@ -1,5 +1,6 @@
 Imports ElectricalOMCommon
 Imports System.ComponentModel
+Imports System.Collections.Generic
 
 Partial Public Class CircuitDetailsDataGrids
     Inherits UserControl
@@ -23,11 +24,22 @@ Partial Public Class CircuitDetailsDataGrids
         r(11) = Math.Round(spaceRow.W / 1000.0, 2)
 
         Dim index = dg.Rows.Add(r)
-        ' Only the circuit text cell is bold. Each row gets its own Font instance.
-        dg.Rows(index).Cells(1).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+        ' Only the circuit text cell is bold. Rows share one bold Font per base font.
+        dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         DicRowIndexSpaceRow.Add(index, spaceRow)
 
     End Sub
+
+    Private ReadOnly _boldRowFonts As New Dictionary(Of Font, Font)
+
+    Private Function BoldRowFont(baseFont As Font) As Font
+        Dim bold As Font = Nothing
+        If Not _boldRowFonts.TryGetValue(baseFont, bold) Then
+            bold = New Font(baseFont, FontStyle.Bold)
+            _boldRowFonts.Add(baseFont, bold)
+        End If
+        Return bold
+    End Function
 
     Public Sub popRevit(dg As DataGridView, element As element, HighLight As Boolean, level As String)
         Dim r(10) As String
@@ -58,7 +70,7 @@ Partial Public Class CircuitDetailsDataGrids
             r(10) = "N/A"
         End If
         Dim index = dg.Rows.Add(r)
-        dg.Rows(index).Cells(1).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+        dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         ElemetsRows(dg).Add(element, index)
         If HighLight Then
             ' This styles the grid's last row rather than row index. The two match only while the
@@ -236,8 +248,8 @@ Partial Public Class CircuitDetailsDataGrids
 
         r(CableIDIconSize) = If(element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Spare, "-", ElectricalOMCommon.Functions.BoolToYesNo(element.ExcludeFromChecks))
         r(ListButtonWidth) = element.DisplayOptionsText()
-        ' A sub-board must have PremisesSettings set here, or this line throws.
-        r(18) = If(element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.SubElectricalTable, DirectCast(element, db).PremisesSettings.PremisesTypeDescription, "-")
+        ' A sub-board without PremisesSettings leaves this cell empty.
+        r(18) = If(element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.SubElectricalTable, DirectCast(element, db).PremisesSettings?.PremisesTypeDescription, "-")
         ' Notes up to 11 characters show in full. Longer notes show the first 10 characters plus
         ' "...", so a 12-character note shows 10 of them.
         r(19) = If(element.Notes Is Nothing, "", If(element.Notes.Length > 11, element.Notes.Substring(0, 10) & "...", element.Notes))
@@ -251,7 +263,7 @@ Partial Public Class CircuitDetailsDataGrids
         End If
 
         Dim index = dg.Rows.Add(r)
-        dg.Rows(index).Cells(1).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+        dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         ElemetsRows(dg).Add(element, index)
 
         If HighLight Then
@@ -333,7 +345,7 @@ Partial Public Class CircuitDetailsDataGrids
         End If
 
         Dim index = dg.Rows.Add(r)
-        dg.Rows(index).Cells(1).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+        dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         ElemetsRows(dg).Add(element, index)
 
         If HighLight Then
@@ -438,7 +450,7 @@ Partial Public Class CircuitDetailsDataGrids
         r(11) = element.InfoVoltsLoadEnd
 
         Dim index = dg.Rows.Add(r)
-        dg.Rows(index).Cells(1).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+        dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         ElemetsRows(dg).Add(element, index)
 
         If HighLight Then
