@@ -481,6 +481,7 @@ Partial Public Class CircuitDetailsDataGrids
 
     Private Sub SetDbCircuits(db As ElectricalOMCommon.db, deep As Boolean, Level As String)
 
+        Dim wasInit As Boolean = isInit
         isInit = True
         If Not Elements.ContainsKey(db.Name) Then
             Elements.Add(db.Name, db)
@@ -508,7 +509,7 @@ Partial Public Class CircuitDetailsDataGrids
         For Each dg As DataGridView In Dgs
             dg.ClearSelection()
         Next
-        isInit = False
+        isInit = wasInit
     End Sub
 
     Private Sub DataGridViewLoad_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridViewLoad.SelectionChanged
