@@ -182,7 +182,8 @@ Partial Public Class CircuitDetailsDataGrids
                             allrowstoselect.Add(row)
                             addIt = True
                         End If
-                    ElseIf selected.TreeNodeType = Tree.TreeNode.enumTreeNodeType.elementNode AndAlso
+                    ElseIf rowElement IsNot Nothing AndAlso
+                    selected.TreeNodeType = Tree.TreeNode.enumTreeNodeType.elementNode AndAlso
                     rowElement.TreeNodeType = Tree.TreeNode.enumTreeNodeType.elementNode AndAlso
                     selected.kind = rowElement.kind AndAlso
                     selected.SPD = rowElement.SPD Then
