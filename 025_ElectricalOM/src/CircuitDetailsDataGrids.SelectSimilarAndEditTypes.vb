@@ -291,6 +291,7 @@ Partial Public Class CircuitDetailsDataGrids
 
             ' The first selected row is the reference for every filter, so at least one row must
             ' be selected.
+            If activeDg Is Nothing OrElse activeDg.SelectedRows.Count = 0 Then Exit Sub
             Dim row = activeDg.SelectedRows(0)
             Dim element As ElectricalOMCommon.Tree.TreeNode = getElementFromRow(row.Index, activeDg)
 
