@@ -429,7 +429,7 @@ Partial Public Class CircuitDetailsDataGrids
         If CellEditKindOf(dg, col) = CellEditKind.StatusLink Then
             BeginInvoke(Sub() OpenStatusMenu(dg, row, col, rows))
         Else
-            BeginInvoke(Sub() PressHeader(dg, col, rows, New ValueSelectorForCircuitDetails.CellAnswer With {.Probe = True}, True))
+            BeginInvoke(Sub() PressHeader(dg, col, rows, Nothing, True))
         End If
 
     End Sub
