@@ -205,7 +205,7 @@ Partial Public Class CircuitDetailsDataGrids
         Next
 
         AddHandler cms.Closed, Sub(s, t)
-                                   RemoveHandler cms.Click, Nothing
+                                   dg.BeginInvoke(New MethodInvoker(Sub() cms.Dispose()))
                                End Sub
         cms.Show(dg, at)
     End Sub
