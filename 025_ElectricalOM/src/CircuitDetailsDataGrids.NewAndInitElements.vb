@@ -244,7 +244,7 @@ Partial Public Class CircuitDetailsDataGrids
         Else
             DataGridViewTextBoxColumnCircuit.HeaderText = "Circuit"
         End If
-        DataGridViewTextBoxColumnCircuit.DefaultCellStyle = dg.DefaultCellStyle
+        DataGridViewTextBoxColumnCircuit.DefaultCellStyle = New DataGridViewCellStyle()
         DataGridViewTextBoxColumnCircuit.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         DataGridViewTextBoxColumnCircuit.ReadOnly = True
         DataGridViewTextBoxColumnCircuit.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
