@@ -100,7 +100,7 @@ Public Class CircuitsDetailsEditor
         If _IsArcFlash Then
             ' Export complete dataGridviews NOT filtered!
             Functions.ExportDatagridToExcel(_tpn.DataGridViewArcFlash, Nothing, New List(Of Integer)({0}), "3Ph " & _tpn.TabControlDetails.TabPages(RC).Text, False, action)
-            Functions.ExportDatagridToExcel(_spn.DataGridViewArcFlash, Nothing, New List(Of Integer)({0}), "1Ph " & _spn.TabControlDetails.TabPages(RC).Text, True, action)
+            Functions.ExportDatagridToExcel(_spn.DataGridViewArcFlash, Nothing, New List(Of Integer)({0}), "1Ph " & _spn.TabControlDetails.TabPages(RC).Text, False, action)
             Functions.ExportDatagridToExcel(_dc.DataGridViewArcFlash, Nothing, New List(Of Integer)({0}), "DC " & _tpn.TabControlDetails.TabPages(RC).Text, True, action)
         Else
             ' Export the filtered one.
