@@ -23,6 +23,7 @@ Public Class ColorGroupsEditor
         Dim mySolidBrush As New SolidBrush(color)
         g.FillRectangle(mySolidBrush, New RectangleF(0, 0, 50, 20))
         mySolidBrush.Dispose()
+        g.Dispose()
         ref = bm
     End Sub
     ''' <summary>
@@ -78,7 +79,7 @@ Public Class ColorGroupsEditor
             If e.RowIndex >= 0 Then
                 ' Only the Description column is editable. The Count check skips rows that have no
                 ' matching group.
-                If e.ColumnIndex = 0 AndAlso _main.ProjectData IsNot Nothing AndAlso _main.ProjectData.ColorGroups.Count > e.RowIndex Then
+                If e.ColumnIndex = 0 AndAlso _main IsNot Nothing AndAlso _main.ProjectData IsNot Nothing AndAlso _main.ProjectData.ColorGroups.Count > e.RowIndex Then
                     _main.ProjectData.ColorGroups(e.RowIndex).Description = DataGridView1.Rows(e.RowIndex).Cells(0).Value
                 End If
             End If
@@ -195,13 +196,15 @@ Public Class ColorGroupsEditor
                 Else
                     For Each sh As BaseShape In _main._schematics_control._multi_selections
                         Dim ocd As CircuitOM = sh.ref
-                        With CType(ocd.TreeNode, element)
-                            If sender Is ToolStripButtonUnColorSkipFeeder Then
-                                .ColorGroupSkipFeeder = Nothing
-                            Else
-                                .ColorGroup = Nothing
-                            End If
-                        End With
+                        If TypeOf ocd.TreeNode Is element Then
+                            With CType(ocd.TreeNode, element)
+                                If sender Is ToolStripButtonUnColorSkipFeeder Then
+                                    .ColorGroupSkipFeeder = Nothing
+                                Else
+                                    .ColorGroup = Nothing
+                                End If
+                            End With
+                        End If
                     Next
                 End If
             End If
@@ -277,7 +280,10 @@ Public Class ColorGroupsEditor
         Try
             If _main IsNot Nothing Then
                 ' Clears both references so main can open a new editor and this form's handlers
-                ' see no main.
+                ' see no main. A description the user has typed is committed first; an editor
+                ' left untouched is not, as under Mono it can hold an empty text.
+                Dim editor = TryCast(DataGridView1.EditingControl, IDataGridViewEditingControl)
+                If editor IsNot Nothing AndAlso editor.EditingControlValueChanged Then DataGridView1.EndEdit()
                 _main.ColorGroupsEditor = Nothing
                 _main = Nothing
             End If
