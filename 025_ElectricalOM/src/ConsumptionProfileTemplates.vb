@@ -408,6 +408,7 @@ Public Class ConsumptionProfileTemplates
         ' adds and paste.
         e.Cancel = TreeView1.SelectedNode IsNot Nothing AndAlso IsSystem(TreeView1.SelectedNode)
         AddLoadDensityTypeToolStripMenuItem.Enabled = TreeView1.SelectedNode IsNot Nothing AndAlso TreeView1.SelectedNode.Name = "C"
+        AddCategoryToolStripMenuItem.Enabled = TreeView1.SelectedNode Is Nothing OrElse TreeView1.SelectedNode.Name = "C"
         CopyToolStripMenuItem.Enabled = TreeView1.SelectedNode IsNot Nothing AndAlso TreeView1.SelectedNode.Name = "T"
         DeleteToolStripMenuItem.Enabled = TreeView1.SelectedNode IsNot Nothing
 
@@ -515,7 +516,7 @@ Public Class ConsumptionProfileTemplates
     Private Sub ClipPasteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ClipPasteToolStripMenuItem.Click, ToolStripButtonClipPaste.Click
         Dim allow As Boolean = False
         If TreeView1.SelectedNode Is Nothing Then
-            allow = True
+            allow = copy_x IsNot Nothing AndAlso copy_x.Name = "C"
         ElseIf IsSystem(TreeView1.SelectedNode) = False AndAlso TreeView1.SelectedNode.Name.StartsWith("C") Then
             allow = True
         End If
