@@ -293,7 +293,7 @@ Public Class ContainmentElementEditor
     ''' stored code is used.
     ''' </summary>
     Private Sub ButtonSelectCable_Click(sender As Object, e As EventArgs) Handles ButtonSelectCable.Click, ButtonSelectCPC.Click
-        Dim f As New CableWeightDiameterPicker
+        Using f As New CableWeightDiameterPicker
         If sender Is ButtonSelectCable Then
             f.SelectedCable = _el.CableSelectedCode
         ElseIf sender Is ButtonSelectCPC Then
@@ -316,5 +316,6 @@ Public Class ContainmentElementEditor
                 End If
             End If
         End If
+        End Using
     End Sub
 End Class
