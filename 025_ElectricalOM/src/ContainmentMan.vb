@@ -297,7 +297,7 @@ Public Class ContainmentMan
                                         StartYr = CE.CableDiameter - CE.CableDiameter / 8 + StartY
                                         StartX -= CE.CableDiameter / 2
                                     Else
-                                        If StartYr > 0 Then
+                                        If StartYr > StartY Then
                                             StartX += CE.CableDiameter / 2
                                         End If
                                         StartYr = StartY
@@ -335,7 +335,7 @@ Public Class ContainmentMan
                                     ' use to map a figure back to its tree node.
                                     circle.XProperties("ID") = CE.ID
                                     t1.XProperties("ID") = CE.ID
-                                    MaxSectionHeight = Math.Max(MaxSectionHeight, Math.Max(StartYr + CE.CableDiameter, CE.CableDiameter))
+                                    MaxSectionHeight = Math.Max(MaxSectionHeight, StartYr - StartY + CE.CableDiameter)
                                 Next
                             Next
                         ElseIf CE.Type = ContainmentElement.EnumContainmentElementType.FixedBarrier Then
@@ -375,6 +375,7 @@ Public Class ContainmentMan
                         riserText.InsertionPoint.y = StartY + MaxSectionHeight + 2 * riserText.Height
                         riserText.Update()
                     Next
+                    ColFig.Clear()
                     ' The base line spans the cable width plus the spare allowance, so a width of
                     ' 200 with 20% spare ends 240 past OrigStartX.
                     Dim line1 As New vdLine(ActiveDoc, New gPoint(OrigStartX, StartY), New gPoint(perc * (StartX - OrigStartX) + StartX, StartY))
