@@ -136,15 +136,15 @@ Public Class CustomAttributesEditor
     End Sub
 
     Private Sub dgvAttributes_BindData()
+        Dim pos = -1
+        If dgvAttributes.SelectedCells.Count > 0 Then
+            pos = dgvAttributes.SelectedCells.Item(0).RowIndex
+        End If
         dgvAttributes.Rows.Clear()
 
         If _attributes IsNot Nothing AndAlso _attributes.Count > 0 Then
             Try
                 dgvAttributes.SuspendLayout()
-                Dim pos = -1
-                If dgvAttributes.SelectedCells.Count > 0 Then
-                    pos = dgvAttributes.SelectedCells.Item(0).RowIndex
-                End If
                 For Each _a In _attributes
                     ' Entries whose array is Nothing are skipped and never reach the grid.
                     If _a.Value IsNot Nothing Then
@@ -156,7 +156,7 @@ Public Class CustomAttributesEditor
                         dgvAttributes.Rows.Add(id, name, val)
                     End If
                 Next
-                If pos > -1 Then
+                If pos > -1 AndAlso pos < dgvAttributes.RowCount Then
                     dgvAttributes.Rows(pos).Cells(1).Selected = True
                 End If
             Catch ex As Exception
