@@ -270,7 +270,7 @@ Partial Module CustomReportInitializer
     ''' <summary>
     ''' Builds the key from the InstallationSetting text, in Greek or English. If the text names
     ''' neither trunking nor conduit, or neither metal nor plastic, the key stays "" and nothing is
-    ''' added when GroupEquipType is off.
+    ''' added.
     ''' </summary>
     Private Sub AddConduitTrunking(element As ElectricalOMCommon.element, HashTable As Hashtable, mc As MaterialCost, Optional GroupEquipType As Boolean = False)
         If element.TypeElement Is Nothing OrElse element.TypeElement.IsSpare = False Then
@@ -307,7 +307,7 @@ Partial Module CustomReportInitializer
             Dim aaa As String = Nothing
             If GroupEquipType Then
                 aaa = key
-                If element._EqTag IsNot Nothing Then
+                If element._EqTag IsNot Nothing AndAlso key <> "" Then
                     key = element._EqTag & key
                 End If
             End If
