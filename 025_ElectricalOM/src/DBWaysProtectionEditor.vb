@@ -243,14 +243,14 @@ Public Class DBWaysProtectionEditor
                     wr.RCD_AdjIDn = f.ProtectiveDeviceSelectorControl1.NumericUpDownRCDAdjIDn.Value
                     wr.RCD_AdjSec = f.ProtectiveDeviceSelectorControl1.NumericUpDownRCDAdj_Sec.Value
                 End If
-                dg.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = wr.RCDDeviceIn.DescriptionWithManufacturer & If(wr.RCDDeviceIn.RCD_Adjustable, "", " | " & wr.RCDDeviceIn.Rating)
+                dg.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = wr.RCDDeviceIn.DescriptionWithManufacturer & If(wr.RCDDeviceIn.RCD_Adjustable, "", " | " & wr.RCDDeviceIn.Rating & "A")
                 _editor.isSave = "*"
             End If
         ElseIf e.RowIndex >= 0 AndAlso e.ColumnIndex = 3 Then
             Dim wr = _predefined._way_rules(e.RowIndex)
             wr.HasRCD = CType(dg.Rows(e.RowIndex).Cells(e.ColumnIndex).EditedFormattedValue, Boolean)
             If wr.HasRCD Then
-                dg.Rows(e.RowIndex).Cells(4).Value = wr.RCDDeviceIn.DescriptionWithManufacturer & If(wr.RCDDeviceIn.RCD_Adjustable, "", " | " & wr.RCDDeviceIn.Rating)
+                dg.Rows(e.RowIndex).Cells(4).Value = wr.RCDDeviceIn.DescriptionWithManufacturer & If(wr.RCDDeviceIn.RCD_Adjustable, "", " | " & wr.RCDDeviceIn.Rating & "A")
             Else
                 dg.Rows(e.RowIndex).Cells(4).Value = "N/A"
             End If
