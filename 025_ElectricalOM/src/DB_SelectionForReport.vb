@@ -638,7 +638,7 @@ Public Class DB_SelectionForReport
         If theGrid Is Me.DataGridViewSelectivity Then
             If Me.selectedElement IsNot Nothing Then Me.SelectivityRowsDic.TryGetValue(Me.selectedElement.Key, row)
         ElseIf Me.selectedElementIndex >= 0 Then
-            row = Me.DataGridViewCircuits.Rows(Me.selectedElementIndex)
+            Me.RowsDic.TryGetValue(Me.selectedElement.Key, row)
         End If
         If row IsNot Nothing Then
             ' Unchecks every row of the current tab. The filter was cleared just before, so this
