@@ -75,7 +75,7 @@ Public Class Daytime
         Dim data As String
         Try
 
-            Dim client As New TcpClient()
+            Using client As New TcpClient()
             client.Connect(host, 13)
             Dim reader As New IO.StreamReader(client.GetStream())
             LastSysTime = DateTime.UtcNow
@@ -84,6 +84,7 @@ Public Class Daytime
 
             ' Close the stream.
             reader.Close()
+            End Using
         Catch ex As SocketException
             Return New Date(1, 1, 1)
         Catch ex As Exception
