@@ -393,7 +393,7 @@ Public Class DiscriminationStudyControl
                     If currentBoard.use_rcd Or currentBoard.useCPD Or currentBoard.useIncomerEarth Or currentBoard.useIncomerSC Then
                         add = True
                     End If
-                    If Not currentBoard Is currNode Then
+                    If Not currentBoard Is _element Then
                         If currentBoard.useCPD Or currentBoard.useIncomerSC Then
                             steps += 1
                         End If
