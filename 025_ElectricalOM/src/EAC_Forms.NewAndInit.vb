@@ -275,7 +275,7 @@ Partial Public Class EAC_Forms
     End Sub
     ''' <summary>
     ''' Walks the whole control tree depth first, handling children before the control itself. Every
-    ''' TextBoxEx, RadioButton and CheckBox below c gets one EICR handler per call.
+    ''' TextBoxEx, RadioButton and CheckBox below c ends up with one EICR handler, however often it is called.
     ''' </summary>
     Public Sub RegisterControl(c As Control)
         For Each child As Control In c.Controls
@@ -284,10 +284,13 @@ Partial Public Class EAC_Forms
         ' RadioButton and CheckBox are separate ButtonBase types, so the order of these two tests
         ' does not change which handler is attached.
         If TypeOf c Is TextBoxEx Then
+            RemoveHandler CType(c, TextBoxEx).TextChanged, AddressOf OnEICR_TextChanged
             AddHandler CType(c, TextBoxEx).TextChanged, AddressOf OnEICR_TextChanged
         ElseIf TypeOf c Is RadioButton Then
+            RemoveHandler CType(c, RadioButton).CheckedChanged, AddressOf OnEICR_RadiobuttonCheckedChanged
             AddHandler CType(c, RadioButton).CheckedChanged, AddressOf OnEICR_RadiobuttonCheckedChanged
         ElseIf TypeOf c Is CheckBox Then
+            RemoveHandler CType(c, CheckBox).CheckedChanged, AddressOf OnEICR_CheckboxCheckedChanged
             AddHandler CType(c, CheckBox).CheckedChanged, AddressOf OnEICR_CheckboxCheckedChanged
         End If
     End Sub
