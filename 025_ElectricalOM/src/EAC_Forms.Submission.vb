@@ -116,6 +116,10 @@ Partial Public Class EAC_Forms
             dr.Check11 = BoolToTickOrXSymbol(CheckBoxPV_N11.Checked)
             dr.Check12 = BoolToTickOrXSymbol(CheckBoxPV_N12.Checked)
             dr.Check13 = BoolToTickOrXSymbol(CheckBoxPV_N13.Checked)
+        Else
+            Me.Cursor = Cursors.Default
+            MessageBox.Show("Επιλέξτε τύπο ελέγχου", "Μήνυμα", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End If
 
         dr.Hlektrologos = TextBoxContructorName.Text
