@@ -197,8 +197,8 @@ Partial Public Class EAC_Forms
         Try
             Dim registry As Microsoft.Win32.RegistryKey
             registry = ValitadeRegistry()
-            If registry IsNot Nothing Then registry.SetValue("EACForms_CheckBoxExcludeRCD", CheckBoxExcludeRCD.Checked)
             GlobalData.EACFormsExcNotUseRCD = CheckBoxExcludeRCD.Checked
+            If registry IsNot Nothing Then registry.SetValue("EACForms_CheckBoxExcludeRCD", CheckBoxExcludeRCD.Checked)
 
         Catch ex As Exception
 
