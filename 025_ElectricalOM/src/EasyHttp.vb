@@ -25,7 +25,7 @@ Public Class EasyHttp
 
         If ContentType <> "" Then
             Request.ContentType = ContentType
-            Request.ContentLength = PostData.Length
+            Request.ContentLength = System.Text.Encoding.UTF8.GetByteCount(PostData)
         End If
 
         If Method = HTTPMethod.HTTP_POST Then
@@ -45,7 +45,10 @@ Public Class EasyHttp
             ResponseStream.Close()
         Catch ex As WebException
             If ex.Response IsNot Nothing Then
-                strResponse = New StreamReader(ex.Response.GetResponseStream()).ReadToEnd()
+                Using ErrorReader As New StreamReader(ex.Response.GetResponseStream())
+                    strResponse = ErrorReader.ReadToEnd()
+                End Using
+                ex.Response.Close()
             Else
                 strResponse = ex.Message
             End If
