@@ -291,7 +291,7 @@ Module Electrical2OMeditionImport
                             EndHere = True
                         ElseIf PD.Contains("BS1361") AndAlso dfamily.Attribute("N").Value.Contains("BS1361") Then
                             EndHere = True
-                        Else
+                        ElseIf Not (PD.Contains("BS88") OrElse PD.Contains("BS3036") OrElse PD.Contains("BS1361")) Then
                             EndHere = True
                         End If
                     Else
@@ -709,7 +709,7 @@ Module Electrical2OMeditionImport
             db_node.RCDAdjustableSec = CDbl(ChildXMLNode.Attributes.Item("RCDAdjustableSec").Value.Replace(REPLACE_SEPARATOR, SYSTEM_SEPARATOR))
 
             db_node.IncomerRCDAdjustableSec = CDbl(ChildXMLNode.Attributes.Item("IncomerRCDAdjustableSec").Value.Replace(REPLACE_SEPARATOR, SYSTEM_SEPARATOR))
-            db_node.IncomerInn_RCD = CDbl(ChildXMLNode.Attributes.Item("IncomerInn_RCD").Value)
+            db_node.IncomerInn_RCD = CDbl(ChildXMLNode.Attributes.Item("IncomerInn_RCD").Value.Replace(REPLACE_SEPARATOR, SYSTEM_SEPARATOR))
 
             db_node.VELROTECComments = ChildXMLNode.Attributes.Item("VELROTECComments").Value
             db_node.VELROTECZs = ChildXMLNode.Attributes.Item("VELROTECZs").Value
@@ -905,7 +905,7 @@ Module Electrical2OMeditionImport
         End If
 
         If ChildXMLNode.Attributes.Item("CPC_In") IsNot Nothing Then
-            db_node.CPC_In = CDbl(ChildXMLNode.Attributes.Item("CPC_In").Value)
+            db_node.CPC_In = CDbl(ChildXMLNode.Attributes.Item("CPC_In").Value.Replace(REPLACE_SEPARATOR, SYSTEM_SEPARATOR))
         End If
 
 
@@ -1463,13 +1463,23 @@ Module Electrical2OMeditionImport
             fsOutputFile.Close()
 
         Catch
-            ' Any failure ends in this message, and the method returns normally to its caller.
+            ' Any failure shows this message and is then passed on to the caller.
             MessageBox.Show("INTERNAL ERROR...")
             'Close the input stream.
-            fsInputFile.Close()
+            If fsInputFile IsNot Nothing Then fsInputFile.Close()
             'Close the output stream.
-            fsOutputFile.Close()
+            If fsOutputFile IsNot Nothing Then fsOutputFile.Close()
+            Throw
         End Try
+    End Sub
+
+    Private Sub EndFailedImport(new_main As main, redraw_guid As Guid)
+        new_main.__schematics_control._ptr_root.EnableLayout(redraw_guid)
+        Try
+            If _MainForm.SplashScreenManager1.IsSplashFormVisible Then _MainForm.SplashScreenManager1.CloseWaitForm()
+        Catch ex As Exception
+        End Try
+        ElectricalOMCommon.Functions.SkipExtensionForImportSpeed = False
     End Sub
 
     ''' <summary>
@@ -1547,6 +1557,7 @@ Module Electrical2OMeditionImport
                         Else
                             MessageBox.Show("Το αρχείο δεν βρέθηκε", "Σφάλμα", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End If
+                        EndFailedImport(new_main, _redraw_guid)
                         Exit Sub
                     End If
                     ' Decrypts to path & "_temp" beside the source, so the folder must be
@@ -1570,6 +1581,9 @@ Module Electrical2OMeditionImport
                     Else
                         MessageBox.Show("Παρουσιάστηκε σφάλμα κατά το άνοιγμα:" & vbCrLf & ex.Message, "Σφάλμα", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
+                    ' A failed decryption leaves its partial temp file behind.
+                    If IO.File.Exists(path & "_temp") Then FileIO.FileSystem.DeleteFile(path & "_temp")
+                    EndFailedImport(new_main, _redraw_guid)
                     Exit Sub
                 End Try
 
@@ -1708,6 +1722,8 @@ Module Electrical2OMeditionImport
                                     Catch ex As Exception
                                         MessageBox.Show("Error: " & ex.Message, "Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                         new_main.Cursor = Cursors.Default
+                                        new_main.TreeView1.EndUpdate()
+                                        EndFailedImport(new_main, _redraw_guid)
                                         new_main.Close()
                                         Exit Sub
                                     End Try
@@ -1798,8 +1814,8 @@ Module Electrical2OMeditionImport
                 .Text = "Building layouts"
                 .E2OMImport = True
                 .Label1.Text = "Building layouts for " & supply.Text
-                ' The progress maximum is taken from count_dbs as it stands when this method runs.
-                .ProgressBar1.Maximum = count_dbs
+                ' The progress maximum is the number of DBs under this supply.
+                .ProgressBar1.Maximum = CountDbs(supply)
                 .new_main = new_main
                 ._redraw_guid = _redraw_guid
                 .supply = supply
@@ -1810,7 +1826,7 @@ Module Electrical2OMeditionImport
                 Dim finalizing_progress As New Electrical2OMeditionImportProgress
                 With finalizing_progress
                     .Label1.Text = "Finalizing layout " & supply.Text
-                    .ProgressBar1.Maximum = count_dbs
+                    .ProgressBar1.Maximum = CountDbs(supply)
                     .new_main = new_main
                     ._redraw_guid = _redraw_guid
                     .supply = supply
@@ -1875,6 +1891,15 @@ Module Electrical2OMeditionImport
             End If
         End If
     End Sub
+
+    Private Function CountDbs(node As ElectricalOMCommon.Tree.TreeNode) As Integer
+        Dim n As Integer = 0
+        For Each child As ElectricalOMCommon.Tree.TreeNode In node.Nodes
+            If child.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then n += 1
+            n += CountDbs(child)
+        Next
+        Return n
+    End Function
 
     ''' <summary>
     ''' Lays out one DB after laying out all of its sub-DBs, depth first. The wait form is opened if
