@@ -68,13 +68,12 @@ Partial Public Class DrawingCommands
                 xr.Update()
 
                 ' If the stored path differs from the chosen one but the file name is the same,
-                ' the chosen file's folder is added to the search path. Contains is a substring
-                ' test, so a folder whose name appears inside the existing path is not added
-                ' again.
+                ' the chosen file's folder is added to the search path, unless it is already one
+                ' of its entries.
                 If Not String.Compare(file, xr.Block.ExternalReferencePath, True) = 0 Then
                     If (Path.GetFileName(file).ToLower = Path.GetFileName(xr.Block.ExternalReferencePath).ToLower) Then
                         Dim dir As String = Path.GetDirectoryName(file)
-                        If Not ActiveDoc.SupportPath.Contains(dir) Then
+                        If Array.IndexOf(ActiveDoc.SupportPath.Split(";"c), dir) < 0 Then
                             ActiveDoc.SupportPath += ";" & dir
                             ActiveDoc.Update()
                         End If

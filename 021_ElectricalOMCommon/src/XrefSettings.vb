@@ -70,7 +70,7 @@ Public Class XrefSettings
 			Dim path As String = System.IO.Path.GetDirectoryName(Ins0.Block.ExternalReferencePath)
 			' Adds the xref's folder to the document search path so the reload can find the file
 			' there.
-			If Not ActiveDoc.SupportPath.Contains(path) Then
+			If Array.IndexOf(ActiveDoc.SupportPath.Split(";"c), path) < 0 Then
 				ActiveDoc.SupportPath += ";" + path
 				ActiveDoc.Update()
 			End If
@@ -127,7 +127,7 @@ Public Class XrefSettings
 				If String.Compare(newXref, block.ExternalReferencePath, True) <> 0 Then
 					If System.IO.Path.GetFileName(newXref).ToLower = System.IO.Path.GetFileName(block.ExternalReferencePath).ToLower Then
 						Dim path As String = System.IO.Path.GetDirectoryName(newXref)
-						If Not doc.SupportPath.Contains(path) Then
+						If Array.IndexOf(doc.SupportPath.Split(";"c), path) < 0 Then
 							doc.SupportPath += ";" + path
 							doc.Update()
 						End If

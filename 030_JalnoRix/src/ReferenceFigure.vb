@@ -263,7 +263,7 @@ Public Class ReferenceFigure
             ' to SupportPath.
             If String.Compare(value, block.ExternalReferencePath, True) <> 0 AndAlso System.IO.Path.GetFileName(value).ToLower() = System.IO.Path.GetFileName(block.ExternalReferencePath).ToLower() Then
                 Dim dirname As String = Path.GetDirectoryName(value)
-                If Not doc.SupportPath.Contains(dirname) Then
+                If Array.IndexOf(doc.SupportPath.Split(";"c), dirname) < 0 Then
                     doc.SupportPath &= ";" + dirname
                 End If
             End If
