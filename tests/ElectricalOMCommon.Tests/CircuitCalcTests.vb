@@ -59,6 +59,15 @@ Public Class CircuitCalcTests
     End Sub
 
     <Fact>
+    Public Sub ConduitCountOfAFourCoreCableWithAChangedNeutral()
+        ' A 3Ph + N circuit, CPC as a separate conductor, its neutral changed: a four-core cable
+        ' stays one cable of four cores; single cores lose the neutral from the like cables.
+        Dim counts = Function(core As Integer) getNumberOfCablesForConduit(False, 1, True, 1, "Separate conductor", 3, core, "", Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TPN, "C1", 1, False, 0, False, 0, 1, False, 0)
+        Assert.Equal({4, 1, 1}, counts(1))
+        Assert.Equal({1, 3, 1}, counts(0))
+    End Sub
+
+    <Fact>
     Public Sub EvChargersOfSixUnitsTakeTheTableC1Diversity()
         ' Six units with a 32 A charger each on one phase: column 4 of Table C1, factor 0.9.
         Dim items = Enumerable.Range(1, 6).Select(Function(u) New ASNZS_MaxDemand.ASNZSDemandItem With {
