@@ -1061,10 +1061,13 @@ Public Class ElectricalInstallationConditionReport
         ' This throws if SupplySettings is Nothing. It starts as a new instance, so this only
         ' happens if a caller assigns Nothing.
         NewObj.SupplySettings = Me.SupplySettings.Clone()
-        ' These two flags are fields, so the property loop does not copy them; they are set
-        ' here.
+        ' These flags and settings are fields, so the property loop does not copy them; they
+        ' are set here.
         NewObj.InspectionExcludeAll = InspectionExcludeAll
         NewObj.ExcludeObservationsFromReport = ExcludeObservationsFromReport
+        NewObj.FISatisfactory = FISatisfactory
+        NewObj.Rectified = Rectified
+        NewObj.ObservationsSorting = ObservationsSorting
 
         ' This reads the backing field, not InspectrionItems, so copying never loads the
         ' source's standard checklist. A source with no items leaves the clone's list empty,
