@@ -65,6 +65,7 @@
 
         ' InspectionExcludeAll is a field, not a property, so the reflection loop never copies it.
         NewCertificate.InspectionExcludeAll = InspectionExcludeAll
+        NewCertificate.ExcludeDeviceList = ExcludeDeviceList
 
         'inspection items
 
