@@ -24,7 +24,7 @@ Public Class Solar_PV_System_Verification_Certificate
             ' Only public properties that can be both read and written are copied, so read-only
             ' ones like InspectionItems, the Sign images and the DateReport strings are skipped.
             ' Public fields such as _InspectionItems and InspectionExcludeAll are not returned by
-            ' GetProperties and keep their constructor values in the copy.
+            ' GetProperties; _InspectionItems keeps its constructor value in the copy.
             If info.CanRead AndAlso info.CanWrite AndAlso Not info.Name.Contains("SupplySettings") AndAlso Not info.Name.Contains("InspectrionItems") Then
                 ' Values are assigned as the getters return them. String_Array therefore ends up
                 ' as the same list instance in both records, and the Sign_File properties store
@@ -55,6 +55,7 @@ Public Class Solar_PV_System_Verification_Certificate
         Newrecord.IsLocked = False
         Newrecord.Status = CertificateBase.CertificateStatus.Draft
         Newrecord.ID = Functions.getGUID(False)
+        Newrecord.InspectionExcludeAll = Me.InspectionExcludeAll
         Return Newrecord
     End Function
 
