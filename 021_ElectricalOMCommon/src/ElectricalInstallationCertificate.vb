@@ -1363,6 +1363,7 @@ Public Class ElectricalInstallationCertificate
         newEICertificate.SupplySettings = Me.SupplySettings.Clone()
 
         newEICertificate.InspectionExcludeAll = Me.InspectionExcludeAll
+        newEICertificate.OneEngineer = Me.OneEngineer
         ' Replaced before the conditional so that the copy never shares this certificate's list.
         newEICertificate._InspectionItems = New List(Of InspectedItem)
 
