@@ -1446,9 +1446,9 @@ verify5:
             End If
         End If
 
-        ' AndAlso binds tighter: NCC_CAI always remaps, while IEC-family regulations remap only
-        ' for reference D.
-        If GlobalData.Regulation = GlobalData.EnumRegulation._18th2026 OrElse GlobalData.IsIECFamily() AndAlso reference = "D" Then
+        ' Only reference D is remapped, under 18th2026 or an IEC-family regulation, as
+        ' getReferenceMethod does.
+        If (GlobalData.Regulation = GlobalData.EnumRegulation._18th2026 OrElse GlobalData.IsIECFamily()) AndAlso reference = "D" Then
             Dim info_code As String = install("info_code")
 
             If ElectricalOMCommon.Electrical2OMeditionFunctions.methods_descriptions.ContainsKey(info_code) AndAlso ElectricalOMCommon.Electrical2OMeditionFunctions.methods_descriptions(info_code).ContainsKey("RefIEC") Then
