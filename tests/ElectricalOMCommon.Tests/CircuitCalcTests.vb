@@ -77,4 +77,13 @@ Public Class CircuitCalcTests
         Assert.Equal(0.9 * 6 * 32, result.Lines.Single(Function(l) l.Group = "C1 (j)(iv)").Amps, 6)
     End Sub
 
+    <Fact>
+    Public Sub ExponentialInrushHoldsItsPeakUntilItsDurationAndThenDecays()
+        ' A transformer's 1000 A inrush for 0.1 s, decaying with tau 0.05 s to its 100 A running.
+        Dim tx As New InrushContribution With {.Inrush = 1000, .Running = 100, .Duration = 0.1, .Decay = InrushDecay.Exponential, .Tau = 0.05}
+
+        Assert.Equal(1000, tx.CurrentAt(0.01, False), 9)
+        Assert.Equal(100 + 900 * Math.Exp(-1), tx.CurrentAt(0.15, False), 9)
+    End Sub
+
 End Class
