@@ -138,6 +138,16 @@ Public Class UKCertificatesJobTests
             End Sub)
     End Sub
 
+    ''' <summary>The list menu's Copy clones a condition report with its FI note choice and its observations' sorting.</summary>
+    <Fact>
+    Public Sub CopiedConditionReportKeepsItsFiNoteAndSorting()
+        Dim c As New ElectricalInstallationConditionReport With {.FISatisfactory = True, .ObservationsSorting = 2}
+        Dim copy = CType(c.Clone(), ElectricalInstallationConditionReport)
+
+        Assert.True(copy.FISatisfactory)
+        Assert.Equal(2, copy.ObservationsSorting)
+    End Sub
+
     ''' <summary>Runs the action answering No to each question box, giving the boxes' texts.</summary>
     Private Shared Function AnsweringNo(action As Action) As List(Of String)
         Dim texts As New List(Of String)
