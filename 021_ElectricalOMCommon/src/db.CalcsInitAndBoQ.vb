@@ -585,6 +585,7 @@ Partial Public Class db
                                 Dim o_r As db.OverloadRun = own_db.OverloadRunToDevices()
                                 If o_r.HasDevices Then
                                     own_db.VoltageStepForFaultLevel = o_r.VoltStep
+                                    VoltStep = o_r.VoltStep
                                     eff_elem = CType(o_r.Devices(0), element)
                                     FromInn = o_r.Inn
                                     Return Math.Round(FromInn * VoltStep, 2)
