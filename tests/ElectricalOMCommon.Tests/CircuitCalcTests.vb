@@ -68,6 +68,18 @@ Public Class CircuitCalcTests
     End Sub
 
     <Fact>
+    Public Sub MeterTailsAddTheirReactanceToTheNeutralLoop()
+        Dim s As New supply With {.VoltsPhase = 230, .imax1 = 16, .imax1n = 16, .usemeterTails2 = True,
+            .Re_circuit = 0.3, .Xe_circuit = 0.2, .Rpn_circuit = 0.3, .Xpn_circuit = 0.2}
+        s.CableSelectionMeterTail.R = 0.04
+        s.CableSelectionMeterTail.X = 0.01
+        Call New db().InitMainDBForCalcs_NEW(s)
+
+        ' The tails count twice in the phase-neutral loop: 0.38 + j0.22 ohm against the supply's 0.30 + j0.20.
+        Assert.Equal(16 * Math.Sqrt(0.3 ^ 2 + 0.2 ^ 2) / Math.Sqrt(0.38 ^ 2 + 0.22 ^ 2), s.IpnLimited, 9)
+    End Sub
+
+    <Fact>
     Public Sub EvChargersOfSixUnitsTakeTheTableC1Diversity()
         ' Six units with a 32 A charger each on one phase: column 4 of Table C1, factor 0.9.
         Dim items = Enumerable.Range(1, 6).Select(Function(u) New ASNZS_MaxDemand.ASNZSDemandItem With {
