@@ -2,8 +2,9 @@ Imports ElectricalOMCommon
 Imports Xunit
 
 ''' <summary>
-''' The protective-device editor's Absolute (Ir settings), Fix first point (let-through curve) and
-''' MaxZs buttons, on a catalogue the editor loads from its fixed files as the main window opens it.
+''' The protective-device editor's Absolute (Ir settings), Fix first point (let-through curve), MaxZs
+''' and ground-fault Copy buttons, on a catalogue the editor loads from its fixed files as the main
+''' window opens it.
 ''' </summary>
 Public Class PDEditorButtonJobTests
 
@@ -37,6 +38,16 @@ Public Class PDEditorButtonJobTests
                            <DeviceFamely Id="MM" Name="TM 400" Compliance="BS EN 60947-2" TrippingType="0">
                                <Devices>
                                    <DeviceIn Id="M400" Rating="400"/>
+                               </Devices>
+                           </DeviceFamely>
+                           <DeviceFamely Id="MG" Name="TM 250 G" Compliance="BS EN 60947-2" TrippingType="0">
+                               <Devices>
+                                   <DeviceIn Id="G160" Rating="160">
+                                       <Settings><GCs><GC L="0.2" V="0.2" Tmin="0.9" Tmax="1.1"/><GC L="0.4" V="0.4" Tmin="0.9" Tmax="1.1"/></GCs></Settings>
+                                   </DeviceIn>
+                                   <DeviceIn Id="G250" Rating="250">
+                                       <Settings><GCs><GC L="0.5" V="0.5" Tmin="0.9" Tmax="1.1"/></GCs></Settings>
+                                   </DeviceIn>
                                </Devices>
                            </DeviceFamely>
                        </DeviceType>
@@ -166,6 +177,29 @@ Public Class PDEditorButtonJobTests
                 Node(tree, "Fuses\gG fuse\32 A")
                 Assert.Equal({"Message: A fuse's first point holds its pre-arcing and total energies!"},
                              Messages(Sub() FormDriver.Item(editor, "ToolStripButton3").PerformClick()))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CopiedGroundFaultStepsPasteOntoTheFamilyAndStayOnTheDevice()
+        WithEditor(
+            Sub(editor, tree)
+                Dim source = Node(tree, "MCCBs\TM 250 G\160 A")
+                Dim steps = CType(source.Tag, XElement).<Settings>.<GCs>.<GC>.Select(Function(g) g.ToString()).ToList()
+                ' The ground-fault tab's Copy, then the tree menu's PasteCopySetting on the family.
+                Dim copy = FormDriver.Find(Of Button)(editor, "Button1")
+                Dim c As Control = copy
+                While c IsNot Nothing
+                    If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
+                    c = c.Parent
+                End While
+                copy.PerformClick()
+                Dim family = Node(tree, "MCCBs\TM 250 G")
+                tree.ContextMenuStrip.Items.Find("PasteCopySettingToolStripMenuItem", False).Single().PerformClick()
+
+                For Each d As TreeNode In family.Nodes
+                    Assert.Equal(steps, CType(d.Tag, XElement).<Settings>.<GCs>.<GC>.Select(Function(g) g.ToString()))
+                Next
             End Sub)
     End Sub
 
