@@ -126,6 +126,28 @@ Public Class PDEditorButtonJobTests
     End Sub
 
     <Fact>
+    Public Sub TrStepsOfADeviceWithoutLongTimeSettingsAreSavedUnderItsNewLT()
+        WithEditor(
+            Sub(editor, tree)
+                Dim device = Node(tree, "MCCBs\TM 400\400 A")
+                ' Auto gives the rows 2 s to 10 s in 4 s steps, with the Min and Max tolerances.
+                For Each box In {("ToolStripTextBoxTrAutoMinValue", "2"), ("ToolStripTextBoxTrAutoMaxValue", "10"), ("ToolStripTextBoxTrAutoStep", "4")}
+                    FormDriver.Item(editor, box.Item1).Text = box.Item2
+                Next
+                Dim tolerances = CType(FormDriver.Item(editor, "ToolStripDropDownButton3"), ToolStripDropDownButton).DropDownItems.OfType(Of ToolStripMenuItem)
+                tolerances.First().DropDownItems(0).Text = "0.8"
+                tolerances.Last().DropDownItems(0).Text = "1.2"
+                FormDriver.Item(editor, "ToolStripButtonAutoTr").PerformClick()
+                FormDriver.Item(editor, "ToolStripButtonSaveTr").PerformClick()
+
+                Dim lt = CType(device.Tag, XElement).<Settings>.<LTs>.<LT>.Single()
+                Assert.Equal("tr", lt.@Setting)
+                Assert.Equal({"2", "6", "10"}, lt.<LTV>.Select(Function(v) v.@L))
+                Assert.Equal({"0.8", "0.8", "0.8"}, lt.<LTV>.Select(Function(v) v.@Tmin))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub FixFirstPointStartsTheLetThroughCurveWhereTheTripCurveEnds()
         WithEditor(
             Sub(editor, tree)
