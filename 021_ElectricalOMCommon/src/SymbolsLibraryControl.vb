@@ -101,12 +101,7 @@ Public Class SymbolsLibraryControl
         Dim last_selected_item_name = ""
         Dim last_selected_item As ListViewItem = Nothing
         If Not Block Is Nothing Then
-            Dim obj As vdPrimary = Block
-            If Not obj.XProperties.FindName("Name") Is Nothing Then
-                last_selected_item_name = obj.XProperties.FindName("Name").PropValue
-            Else
-                last_selected_item_name = Block.Name
-            End If
+            last_selected_item_name = Block.Name
         End If
 
         ' Items are cleared before the old image list is disposed, so no item shows an image from
