@@ -15,10 +15,11 @@ Partial Public Class SymbolBuilder
 
     Public WithEvents BaseControl As MiviTroBaseControl
 
+    Private previousDisableAutoSave As Boolean
     Private Sub SymbolBuilder_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
         DrawingCommands1.SaveLoadOsnapStatus(False, If(FromFrame, "FrameBuilder", "SymbolBuilder"))
-        DisableAutoSave = False
+        DisableAutoSave = previousDisableAutoSave
     End Sub
     Private Sub SymbolBuilder_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Any running drawing action is ended before the unsaved-changes check, so the prompt sees
@@ -79,7 +80,8 @@ Partial Public Class SymbolBuilder
         Else
             TabControl1.TabPages.Remove(TabPageFrame)
         End If
-        ' Auto-save stays off while the builder is open and is turned back on in FormClosed.
+        ' Auto-save stays off while the builder is open and is restored in FormClosed.
+        previousDisableAutoSave = DisableAutoSave
         DisableAutoSave = True
         ' KeyPreview lets this form's KeyDown see Delete, Ctrl+Z and Ctrl+Y before the focused
         ' drawing control does.
