@@ -98,4 +98,24 @@ Public Class CircuitCalcTests
         Assert.Equal(100 + 900 * Math.Exp(-1), tx.CurrentAt(0.15, False), 9)
     End Sub
 
+    <Fact>
+    Public Sub EarthFaultCurrentLimitedByMeterTailsTakesTheirReactance()
+        ' A three-phase supply with 0.01 Ω / 0.005 Ω meter tails: the earth loop adds both tails' R and X.
+        Dim s As New supply With {._type = 3, .usemeterTails2 = True}
+        s.CableSelectionMeterTail.R = 0.01
+        s.CableSelectionMeterTail.X = 0.005
+        Dim ie = 1000 * s.imax2 / (s.VoltsPhase / Math.Sqrt(s.Re_earth ^ 2 + s.Xe_earth ^ 2))
+        Dim ze = Math.Sqrt((s.Re_earth + 2 * 0.01) ^ 2 + (s.Xe_earth + 2 * 0.005) ^ 2)
+
+        Call New db().InitMainDBForCalcs(s)
+
+        Assert.Equal(ie * s.VoltsPhase / (ze * 1000), s.IpnLimited, 9)
+    End Sub
+
+    <Fact>
+    Public Sub CalculatedSizeRoundedUpToAKcmilSizeTakesTheKcmilSuffix()
+        ' 110 mm² is above 4/0 (107 mm²), so it rounds up to 250 kcmil (127 mm²).
+        Assert.Equal("=250kmil", USA_Functions.mm2toAWG(110, True, True))
+    End Sub
+
 End Class
