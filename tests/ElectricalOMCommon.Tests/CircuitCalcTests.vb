@@ -118,4 +118,22 @@ Public Class CircuitCalcTests
         Assert.Equal("=250kmil", USA_Functions.mm2toAWG(110, True, True))
     End Sub
 
+    <Fact>
+    Public Sub PowerFactorCorrectionCountsTheLoadOfEveryPhase()
+        ' A correction bank on a board loaded 10 kVA per phase at pf 0.8: 24 kW in all, and
+        ' 18 kvar before correction.
+        Dim board As New db
+        Dim bank As New element(Nothing, 0)
+        board.Nodes.Add(bank)
+        bank._kind = "999"
+        bank._pf = 0.95
+        board.Load_L1_NotCorrected_sp = 10 : board.Load_L2_NotCorrected_sp = 10 : board.Load_L3_NotCorrected_sp = 10
+        board.PF_L1 = 0.8 : board.PF_L2 = 0.8 : board.PF_L3 = 0.8
+
+        Dim results = bank.getPowerFactorCorrectionResults()
+
+        Assert.Equal(24000, results("w"), 6)
+        Assert.Equal(18000 - Math.Sqrt((24000 / 0.95) ^ 2 - 24000 ^ 2), results("var"), 6)
+    End Sub
+
 End Class
