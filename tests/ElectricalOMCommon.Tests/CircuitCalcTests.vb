@@ -136,4 +136,15 @@ Public Class CircuitCalcTests
         Assert.Equal(18000 - Math.Sqrt((24000 / 0.95) ^ 2 - 24000 ^ 2), results("var"), 6)
     End Sub
 
+    <Fact>
+    Public Sub ACopiedBatterySetupKeepsItsDischargeVoltage()
+        ' A supply copy takes its battery setup through Clone.
+        Dim battery As New supply.BateryIsc With {.Cells = 55, .DischargeVolts = 110}
+
+        Dim copy = battery.Clone()
+
+        Assert.Equal(55, copy.Cells)
+        Assert.Equal(110.0, copy.DischargeVolts)
+    End Sub
+
 End Class
