@@ -412,7 +412,7 @@ Partial Public Class CircuitDetailsDataGrids
             ' The rows are taken now, so a selection change before the deferred call does not
             ' alter them.
             Dim rows As List(Of Integer) = RowsFor(dg, row, col)
-            BeginInvoke(Sub() PressHeader(dg, col, rows, New ValueSelectorForCircuitDetails.CellAnswer With {.Probe = True}, True))
+            BeginInvoke(Sub() PressHeader(dg, col, rows, Nothing, True))
             Exit Sub
         End If
         If kind = CellEditKind.StatusLink AndAlso e.KeyCode = Keys.F2 AndAlso IsStatusRow(dg, row) Then
