@@ -112,7 +112,7 @@ Partial Public Class CircuitDetailsDataGrids
         Rowni(19) = YesNo(element.ShowMethod)
         Rowni(20) = element._CableClass
         Dim index As Integer = dg.Rows.Add(Rowni)
-        dg.Rows(index).Cells(1).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+        dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         ElemetsRows(dg).Add(element, index)
 
         If HighLight Then
@@ -174,7 +174,7 @@ Partial Public Class CircuitDetailsDataGrids
         End If
 
         Dim index As Integer = dg.Rows.Add(Rowni)
-        dg.Rows(index).Cells(1).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+        dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         ElemetsRows(dg).Add(element, index)
 
         If HighLight Then
@@ -225,7 +225,7 @@ Partial Public Class CircuitDetailsDataGrids
         Rowni(9) = BoolToYesNo(element.Cuv)
 
         Dim index As Integer = dg.Rows.Add(Rowni)
-        dg.Rows(index).Cells(1).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+        dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         ElemetsRows(dg).Add(element, index)
         If HighLight Then
             dg.Rows(dg.Rows.Count - 1).DefaultCellStyle.BackColor = Color.LightGreen
@@ -369,7 +369,7 @@ Partial Public Class CircuitDetailsDataGrids
 
         Dim rowIndex As Integer = dg.Rows.Add(Rowni)
 
-        dg.Rows(rowIndex).Cells(1).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+        dg.Rows(rowIndex).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
 
         If element.Ib > (element.Inn * CurrentRating) OrElse (Rating >= 0 AndAlso Rating < Math.Round(element.Ib, 2)) OrElse element.ZsOnEarthFault > element.upper_lim_zs Then
             dg.Rows(rowIndex).DefaultCellStyle.ForeColor = Color.Red

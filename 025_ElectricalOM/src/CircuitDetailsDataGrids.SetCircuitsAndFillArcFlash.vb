@@ -485,10 +485,10 @@ Partial Public Class CircuitDetailsDataGrids
                 Dim rr As Integer = dg.Rows.Add(e)
                 ' Only active calculations get the coloured, bold category cell.
                 If Not arc.Deactivated Then
-                    dg.Rows(rr).Cells(7).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+                    dg.Rows(rr).Cells(7).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
                     dg.Rows(rr).Cells(7).Style.BackColor = color
                     dg.Rows(rr).Cells(7).Style.SelectionBackColor = color
-                    dg.Rows(rr).Cells(7).Style.Font = New Font(dg.DefaultCellStyle.Font, FontStyle.Bold)
+                    dg.Rows(rr).Cells(7).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
                     dg.Rows(rr).Cells(7).Style.SelectionForeColor = Color.Black
                 End If
 
