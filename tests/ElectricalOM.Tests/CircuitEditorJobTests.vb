@@ -218,4 +218,43 @@ Public Class CircuitEditorJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A cable route section saved in the circuit editor's route selector for 2.5 mm² is offered
+    ''' again for 2.5 mm² with its length where the decimal separator is a comma: the file keeps
+    ''' "2.5" and "12.5" as written, and the selector reads them back as written.
+    ''' </summary>
+    <Fact>
+    Public Sub SavedRouteSectionIsOfferedAgainWhereTheDecimalSeparatorIsAComma()
+        Ui.Run(
+            Sub()
+                IO.File.Delete(GlobalData.CableRouteSections_File)
+                Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                Try
+                    Dim texts As New List(Of String)
+                    Using saving As New Global.ElectricalOM.CableRuteSelector
+                        SetMember(saving, "csa", 2.5)
+                        Invoke(saving, "CableRuteSelector_Load", saving, EventArgs.Empty)
+                        Ctl(Of TextBox)(saving, "TextBoxSectionName").Text = "Riser"
+                        Ctl(Of NumericUpDown)(saving, "NumericUpDownLength").Value = 12.5D
+                        texts.AddRange(Answering(Of Form)(Sub() Invoke(saving, "Button1_Click", saving, EventArgs.Empty), Nothing))
+                    End Using
+                    Assert.Equal({"Message: Successful save"}, texts)
+                    Using f As New Global.ElectricalOM.CableRuteSelector
+                        SetMember(f, "csa", 2.5)
+                        Invoke(f, "CableRuteSelector_Load", f, EventArgs.Empty)
+                        Dim saved = Ctl(Of ComboBox)(f, "ComboBoxSaved")
+                        Dim length = Ctl(Of NumericUpDown)(f, "NumericUpDownLength")
+                        Assert.Equal(1, saved.Items.Count)
+                        length.Value = 1
+                        saved.SelectedIndex = 0
+                        Assert.Equal("Riser", Ctl(Of TextBox)(f, "TextBoxSectionName").Text)
+                        Assert.Equal(12.5D, length.Value)
+                    End Using
+                Finally
+                    Threading.Thread.CurrentThread.CurrentCulture = culture
+                End Try
+            End Sub)
+    End Sub
+
 End Class
