@@ -180,7 +180,7 @@ Module Electrical2OMeditionImport
                 ' type, watt and num are required on a spare; a missing one throws and ends the
                 ' import.
                 spare_node.type = CInt(ChildXMLNode.Attributes.Item("type").Value)
-                spare_node._watt = CDbl(ChildXMLNode.Attributes.Item("watt").Value)
+                spare_node._watt = CDbl(ChildXMLNode.Attributes.Item("watt").Value.Replace(REPLACE_SEPARATOR, SYSTEM_SEPARATOR))
                 spare_node.num = CInt(ChildXMLNode.Attributes.Item("num").Value)
 
                 ParentNode.Nodes.Add(spare_node)
@@ -744,7 +744,7 @@ Module Electrical2OMeditionImport
                 db_node.IncomerInn_RCD = CDbl(ChildXMLNode.Attributes.Item("IncomerInn_RCD").Value.Replace(REPLACE_SEPARATOR, SYSTEM_SEPARATOR))
             Catch ex_1 As Exception
                 Try
-                    db_node.IncomerInn_RCD = CDbl(ChildXMLNode.Attributes.Item("IncomersPDDescriptorSC4").Value)
+                    db_node.IncomerInn_RCD = CDbl(ChildXMLNode.Attributes.Item("IncomersPDDescriptorSC4").Value.Replace(REPLACE_SEPARATOR, SYSTEM_SEPARATOR))
                 Catch ex_2 As Exception
 
                 End Try
