@@ -286,6 +286,27 @@ Public Class ColouringJobTests
             End Sub)
     End Sub
 
+    ''' <summary>The colour groups editor closed while a group's description is being typed keeps the typed description.</summary>
+    <Fact>
+    Public Sub ColourGroupDescriptionTypedWhenTheEditorClosesIsKept()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Press(Ctl(Of ToolStripMenuItem)(project, "EditColouringGroupsToolStripMenuItem"), texts)
+                Dim editor = project.ColorGroupsEditor
+                Press(Ctl(Of ToolStripButton)(editor, "ToolStripButtonAdd"), texts)
+                Dim grid = Ctl(Of DataGridView)(editor, "DataGridView1")
+                grid.CurrentCell = grid.Rows(0).Cells(0)
+                grid.BeginEdit(True)
+                grid.EditingControl.Text = "Lighting"
+                editor.Close()
+                NoErrors(texts)
+                Assert.Equal("Lighting", project.ProjectData.ColorGroups.Single().Description)
+            End Sub)
+    End Sub
+
     ''' <summary>The colour groups editor's legend button closes the editor and places the groups' legend on the page.</summary>
     <Fact>
     Public Sub ColourGroupsLegendIsPlacedOnThePage()
