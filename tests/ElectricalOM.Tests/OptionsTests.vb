@@ -129,6 +129,24 @@ Public Class OptionsTests
             End Sub)
     End Sub
 
+    ' The bill of quantities by type: a circuit with an equipment tag and no conduit or trunking in its
+    ' installation gets no conduit or trunking row.
+    <Fact>
+    Public Sub BillOfQuantitiesByTypeGivesATaggedCircuitWithoutConduitNoConduitRow()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                net.SinglePhase._EqTag = "Lighting"
+                net.SinglePhase.InstallationSetting = ""
+                Dim initializer = ProgramType("CustomReportInitializer")
+                Invoke(initializer, "getBillOfQuantitiesByTypeDataSet", net.Project, False)
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+                Dim lengths = CType(Member(initializer, "ConduitTrunkingLengths"), Hashtable)
+                Assert.DoesNotContain("Lighting", lengths.Keys.Cast(Of String)())
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub MaterialCostOfAProjectWithoutCircuitsSaysSo()
         Ui.Run(
