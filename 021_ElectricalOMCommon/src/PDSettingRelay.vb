@@ -146,7 +146,7 @@ Public Class PDSettingRelay
                     _ci.FigureWithHatch = Nothing
                 End If
                 If (Not _ci.FigureMin Is Nothing) Then
-                    ' The FigureMax position is read after the removals below, so that FigureMin
+                    ' The FigureMax position is read after the removals above, so that FigureMin
                     ' is reinserted at it and the hatch one place after it.
                     _ci.FigureMin.Document.Model.Entities.RemoveItem(_ci.FigureMin)
                     _ci.FigureMin.Document.Model.Entities.RemoveItem(_ci.FigureWithHatch)
