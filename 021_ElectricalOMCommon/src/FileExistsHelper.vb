@@ -1,8 +1,6 @@
 Public Class FileExistsHelper
 
     Private Shared m_Thread As Threading.Thread
-    Private Shared m_File As String = String.Empty
-    Private Shared m_Exists As Boolean = False
 
     ''' <summary>
     ''' Checks for file existence, but stops checking after timeOut milliseconds.
@@ -10,8 +8,6 @@ Public Class FileExistsHelper
     Public Shared Function FileExists(ByVal file As String, Optional timeOut As Integer = 2000) As Boolean
 
         ' Each call keeps its own result, so concurrent or abandoned checks do not mix paths.
-        m_File = file
-        m_Exists = False
         Dim exists As Boolean = False
 
         ' The token cancels itself after timeOut milliseconds (2000 by default). Wait then throws
@@ -32,9 +28,5 @@ Public Class FileExistsHelper
         End Using
         Return exists
     End Function
-
-    Private Shared Sub CallFileExists()
-        m_Exists = My.Computer.FileSystem.FileExists(m_File)
-    End Sub
 
 End Class
