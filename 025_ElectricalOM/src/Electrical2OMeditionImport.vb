@@ -28,7 +28,6 @@ Module Electrical2OMeditionImport
     ''' and walked at the end to leave compacted mode.
     ''' </summary>
     Private AllDbs As List(Of db)
-    Private count_dbs As Integer = 0
 
     ''' <summary>
     ''' Walks the XML children of one node and rebuilds them under ParentNode, choosing by the
@@ -42,10 +41,6 @@ Module Electrical2OMeditionImport
         For Each ChildXMLNode As XmlNode In XMLNode.ChildNodes
             Dim EnableContextMenu As Boolean = False
             If ChildXMLNode.Attributes.Item("name").Value.StartsWith("DB") Then
-                ' count_dbs counts DBs at every depth below the current supply. It is reset to 0
-                ' per supply before this method is called.
-                count_dbs += 1
-
                 Dim db_node As New ElectricalOMCommon.db
                 AllDbs.Add(db_node)
 
@@ -1736,9 +1731,6 @@ Module Electrical2OMeditionImport
                                     new_main.TreeView1.Nodes.Add(supply_node)
                                 End If
                                 All_supplies.Add(supply_node)
-                                ' Reset per supply, so count_dbs holds the DB count of the supply
-                                ' being read.
-                                count_dbs = 0
                                 If ChildXMLNode.ChildNodes.Count > 0 Then
                                     AddChildNodes(ChildXMLNode, supply_node, new_main)
                                 End If
