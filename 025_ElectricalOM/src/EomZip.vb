@@ -288,7 +288,7 @@ Public NotInheritable Class EomZip
 
         Public Sub New(ByVal zipPath As String)
             _zipPath = zipPath
-            _tmp = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".zip")
+            _tmp = Path.Combine(Path.GetDirectoryName(Path.GetFullPath(zipPath)), Guid.NewGuid().ToString("N") + ".zip")
             Dim n As Date = Date.Now
             ' Seconds are stored halved, giving 2-second resolution. Example: 14:37:09 gives (14
             ' << 11) Or (37 << 5) Or 4 = 29860.
@@ -419,9 +419,9 @@ Public NotInheritable Class EomZip
             _fs.Dispose()
             _fs = Nothing
 
-            ' File.Move without overwrite fails if the target exists.
-            If IO.File.Exists(_zipPath) Then IO.File.Delete(_zipPath)
-            IO.File.Move(_tmp, _zipPath)
+            ' The temporary file lies beside the target, so File.Replace swaps it in by a rename on
+            ' the same volume, and a failed move leaves the old archive.
+            If IO.File.Exists(_zipPath) Then IO.File.Replace(_tmp, _zipPath, Nothing) Else IO.File.Move(_tmp, _zipPath)
             _committed = True
         End Sub
 
