@@ -60,6 +60,7 @@ Public Class EquiomentTagLookup
             Dim b As New SolidBrush(Color.FromArgb(Me.DicColors(d)))
             g.FillRectangle(b, New RectangleF(0, 0, Me.DataGridView1.Columns(1).Width, 20))
             b.Dispose()
+            g.Dispose()
             t(1) = bmp
             ' The row takes its values before it joins the grid: Mono's Rows.Add(values) adds the
             ' row, and raises the selection change that fills the circuits, before its values are set.
