@@ -63,6 +63,7 @@ Public Class EquipmentTagColors
             brus = New Drawing.SolidBrush(Drawing.Color.FromArgb(DicColors(k)))
             g.FillRectangle(brus, New Drawing.RectangleF(0, 0, DataGridView1.Columns(1).Width, 20))
             brus.Dispose()
+            g.Dispose()
             DataGridView1.Rows.Add(k, ima, Nothing)
         Next
     End Sub
@@ -83,8 +84,12 @@ Public Class EquipmentTagColors
                 brus = New Drawing.SolidBrush(Drawing.Color.FromArgb(DicColors(key)))
                 g.FillRectangle(brus, New Drawing.RectangleF(0, 0, DataGridView1.Columns(1).Width, 20))
                 brus.Dispose()
+                g.Dispose()
+                Dim oldIma = TryCast(DataGridView1.Rows(e.RowIndex).Cells(1).Value, Drawing.Image)
                 DataGridView1.Rows(e.RowIndex).Cells(1).Value = ima
+                If oldIma IsNot Nothing Then oldIma.Dispose()
             End If
+            col.Dispose()
         End If
     End Sub
 
