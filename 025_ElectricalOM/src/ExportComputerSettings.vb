@@ -252,12 +252,20 @@ Public Class ExportComputerSettings
 			Dim filteredLines As New List(Of String)()
 			Dim skipCurrentSection As Boolean = False
 			Dim currentSectionPath As String = String.Empty
+			' Set while the continuation lines of a dropped value are being skipped. A value line
+			' ending with "\" continues on the next line.
+			Dim skipValueContinuation As Boolean = False
 			' Only named value lines such as "Name"="x" match. Default values ("@=") and header
 			' lines never match and are kept.
 			Dim valueLineRegex As New Regex("^\s*""(?<name>[^""]+)""\s*=", RegexOptions.Compiled)
 
 			For Each currentLine As String In File.ReadAllLines(temporaryRegFilePath)
 				Dim trimmedLine As String = currentLine.Trim()
+
+				If skipValueContinuation Then
+					skipValueContinuation = trimmedLine.EndsWith("\")
+					Continue For
+				End If
 
 				If trimmedLine.StartsWith("[") AndAlso trimmedLine.Contains("]") Then
 					' The section path is the text between "[" and the first "]".
@@ -280,6 +288,7 @@ Public Class ExportComputerSettings
 						Dim valueName As String = valueMatch.Groups("name").Value
 						' Value exclusion applies only inside the exported root and its subkeys.
 						If excludedValueNameSet.Contains(valueName) AndAlso currentSectionPath.StartsWith(registryKeyPath, StringComparison.OrdinalIgnoreCase) Then
+							skipValueContinuation = trimmedLine.EndsWith("\")
 							Continue For
 						End If
 					End If
