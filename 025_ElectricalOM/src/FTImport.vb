@@ -360,6 +360,7 @@ Public Class FTImport
                                         sup.Rpn_circuit = sup.Re_circuit
                                         sup.Xpn_circuit = sup.Xe_circuit
                                     End If
+                                    t2 = Nothing
                                     FTimportFunctions.SetStingXValue(t2,
                                                                      certDetails.Element("ExtEarthLoopImp_Measured"))
                                     If Double.TryParse(t2, r) Then
@@ -378,8 +379,8 @@ Public Class FTImport
                                     End If
 
                                     'DB
-                                    Dim BS = certDetails.Element("BSENDevice").Value
-                                    Dim Rating = certDetails.Element("OverCurrentRating").Value
+                                    Dim BS = If(certDetails.Element("BSENDevice") Is Nothing, Nothing, certDetails.Element("BSENDevice").Value)
+                                    Dim Rating = If(certDetails.Element("OverCurrentRating") Is Nothing, Nothing, certDetails.Element("OverCurrentRating").Value)
                                     Dim Type = ""
                                     If certDetails.Element("OverCurrentType") IsNot Nothing Then
                                         Type = "Type " & certDetails.Element("OverCurrentType").Value
@@ -396,7 +397,8 @@ Public Class FTImport
                                     ' The arguments follow the same order as getprotectiveDevice:
                                     ' "Generic" comes first, then the BS value, type, rating and
                                     ' capacity.
-                                    Dim CodeTMP = PDimportFunctions.PDEntity.getEomCodeFromPDdevice("Generic", BS, "", Type, Rating, ShortCircuitCapacity)
+                                    Dim CodeTMP As String = Nothing
+                                    If BS IsNot Nothing AndAlso Rating IsNot Nothing Then CodeTMP = PDimportFunctions.PDEntity.getEomCodeFromPDdevice("Generic", BS, "", Type, Rating, ShortCircuitCapacity)
                                     If CodeTMP IsNot Nothing Then
                                         db1._PDSCId = CodeTMP
 
@@ -580,6 +582,7 @@ Public Class FTImport
                             MessageBox.Show("The main supply must have the same phase as the main DB", "Message",
                                             MessageBoxButtons.OK,
                                             MessageBoxIcon.Error)
+                            _main.TreeView1.SkipTreeSelectEvent = False
                             Return
                         End If
                         _main.TreeView1.SkipTreeSelectEvent = False
