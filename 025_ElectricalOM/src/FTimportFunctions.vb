@@ -386,8 +386,8 @@ Module FTimportFunctions
                                         xEICPage2Added = True
                                         Exit For
                                     End If
-                                    If xEICPage2Added Then Exit For
                                 Next
+                                If xEICPage2Added Then Exit For
                             End If
                         Next
                     End If
