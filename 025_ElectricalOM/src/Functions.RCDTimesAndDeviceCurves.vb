@@ -405,7 +405,7 @@ Partial Module Functions
     Public Function IsValidEmail(email As String) As Boolean
 
         Dim emailPattern As String = "^([a-zA-Z0-9_\-\.]+)@[a-z0-9-]+(\.[a-z0-9-]+)*(\.[a-z]{2,6})$"
-        Dim emailRegex As New Regex(emailPattern, RegexOptions.IgnorePatternWhitespace)
+        Dim emailRegex As New Regex(emailPattern, RegexOptions.IgnoreCase)
         Dim isValid As Boolean = False
         ' Null or empty input returns False without reaching the regex.
         If String.IsNullOrEmpty(email) Then
@@ -462,7 +462,9 @@ Partial Module Functions
         path.FillMode = FillMode.Winding
         ' Widening turns the line into a 5 px outline. Winding fill keeps areas where segments
         ' overlap filled instead of leaving holes.
-        path.Widen(New Pen(Color.Red, 5))
+        Using widenPen As New Pen(Color.Red, 5)
+            path.Widen(widenPen)
+        End Using
 
         Return path
     End Function
@@ -484,7 +486,9 @@ Partial Module Functions
         Next
 
         path.FillMode = FillMode.Winding
-        path.Widen(New Pen(Color.Red, 5))
+        Using widenPen As New Pen(Color.Red, 5)
+            path.Widen(widenPen)
+        End Using
 
         Return path
     End Function
