@@ -17,6 +17,7 @@ Partial Module Functions
         xFactor = Math.Ceiling(Math.Log10(max_ampere) - Math.Log10(min_ampere))
 
         g = Graphics.FromImage(pic)
+        Dim labelFont As New Font("arial", 10, FontStyle.Regular) : Dim boldLabelFont As New Font("arial", 10, FontStyle.Bold)
         g.Clear(Color.Cornsilk)
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         g.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
@@ -40,11 +41,11 @@ Partial Module Functions
                 pBackgroundHorizontal.AddLine(New PointF(x1 - 5, y1), New PointF(x2, y1))
                 listOfAxisPathsBackground.Add(pBackgroundHorizontal)
                 If temp2 >= 1000 Then
-                    g.DrawString((temp2 / 1000) & "k", New Font("arial", 10, FontStyle.Regular), Brushes.Black, x1 - 35, y1 - 10)
+                    g.DrawString((temp2 / 1000) & "k", labelFont, Brushes.Black, x1 - 35, y1 - 10)
                 ElseIf temp2 <= 0.001 Then
-                    g.DrawString((temp2 * 1000) & "m", New Font("arial", 10, FontStyle.Regular), Brushes.Black, x1 - 35, y1 - 10)
+                    g.DrawString((temp2 * 1000) & "m", labelFont, Brushes.Black, x1 - 35, y1 - 10)
                 Else
-                    g.DrawString(temp2, New Font("arial", 10, FontStyle.Regular), Brushes.Black, x1 - 35, y1 - 10)
+                    g.DrawString(temp2, labelFont, Brushes.Black, x1 - 35, y1 - 10)
                 End If
             Else
                 ' Positions 13 and 23 get dashed lines with fixed labels 0.4 and 5. Position 13 is
@@ -54,13 +55,13 @@ Partial Module Functions
                     Dim p As New Drawing2D.GraphicsPath()
                     p.AddLine(New PointF(x1 - 5, y1), New PointF(x2, y1))
                     listOfAxisPaths.Add(p)
-                    g.DrawString(0.4, New Font("arial", 10, FontStyle.Bold), Brushes.Black, x1 - 35, y1 - 10)
+                    g.DrawString(0.4, boldLabelFont, Brushes.Black, x1 - 35, y1 - 10)
                 ElseIf position = 23 Then
 
                     Dim p As New Drawing2D.GraphicsPath()
                     p.AddLine(New PointF(x1 - 5, y1), New PointF(x2, y1))
                     listOfAxisPaths.Add(p)
-                    g.DrawString(5, New Font("arial", 10, FontStyle.Bold), Brushes.Black, x1 - 35, y1 - 10)
+                    g.DrawString(5, boldLabelFont, Brushes.Black, x1 - 35, y1 - 10)
                 Else
                     Dim p As New Drawing2D.GraphicsPath()
                     p.AddLine(New PointF(x1, y1), New PointF(x2, y1))
@@ -89,14 +90,14 @@ Partial Module Functions
                 pBackgroundVertical.AddLine(New PointF(x, y2 + 5), New PointF(x, y1))
                 listOfAxisPathsBackground.Add(pBackgroundVertical)
                 If temp >= 100000000 Then
-                    g.DrawString((temp / 100000000) & "M", New Font("arial", 10, FontStyle.Regular), Brushes.Black, x - 5, y2 + 10)
+                    g.DrawString((temp / 100000000) & "M", labelFont, Brushes.Black, x - 5, y2 + 10)
                 ElseIf temp >= 100000 Then
-                    g.DrawString((temp / 100000) & "k", New Font("arial", 10, FontStyle.Regular), Brushes.Black, x - 5, y2 + 10)
+                    g.DrawString((temp / 100000) & "k", labelFont, Brushes.Black, x - 5, y2 + 10)
                 Else
                     ' Ampere values on this axis are 100 times the labelled value, so labels
                     ' divide by 100. The k and M cases do the same: 100000 shows 1k and 100000000
                     ' shows 1M.
-                    g.DrawString(temp / 100, New Font("arial", 10, FontStyle.Regular), Brushes.Black, x - 5, y2 + 10)
+                    g.DrawString(temp / 100, labelFont, Brushes.Black, x - 5, y2 + 10)
                 End If
             Else
                 Dim p As New Drawing2D.GraphicsPath()
@@ -122,13 +123,16 @@ Partial Module Functions
         For Each grd_path As Drawing2D.GraphicsPath In list_of_paths 'gia ta lighter axones
             g.DrawPath(Pens.LightGray, grd_path)
         Next
+        Dim backgroundPen As New Pen(Color.Gray, 2)
         For Each path As Drawing2D.GraphicsPath In listOfAxisPathsBackground
-            g.DrawPath(New Pen(Color.Gray, 2), path)
+            g.DrawPath(backgroundPen, path)
         Next
+        backgroundPen.Dispose()
         For Each p As Drawing2D.GraphicsPath In listOfAxisPaths
             Dim pen As New Pen(Color.Black) : pen.Width = 2
             pen.DashStyle = Drawing2D.DashStyle.Dash
             g.DrawPath(pen, p)
+            pen.Dispose()
         Next
 
         If Ief > 0 Then
@@ -138,6 +142,7 @@ Partial Module Functions
             Dim endingPoint As New PointF(left + (width / xFactor) * Math.Log10(Ief * Default_optionsCalcDiscrSensAmpere * 100), top + height - (height / yFactor) * Math.Log10(1))
             Dim p2 As New Pen(Color.DarkRed) : p2.DashStyle = Drawing2D.DashStyle.Dash : p2.Width = 3
             g.DrawLine(p2, startingPoint, endingPoint)
+            p2.Dispose()
             g.DrawString("Ief", New Font("Arial", 10, FontStyle.Bold), Brushes.DarkRed, startingPoint2)
         End If
 
@@ -149,33 +154,38 @@ Partial Module Functions
             Dim endingPoint As New PointF(left + (width / xFactor) * Math.Log10(maxIsc * Default_optionsCalcDiscrSensAmpere * 100), top + height - (height / yFactor) * Math.Log10(1))
             Dim p2 As New Pen(Color.Red) : p2.DashStyle = Drawing2D.DashStyle.Dash : p2.Width = 3
             g.DrawLine(p2, startingPoint, endingPoint)
+            p2.Dispose()
             g.DrawString("maxIsc", New Font("Arial", 10, FontStyle.Bold), Brushes.Red, startingPoint2)
 
         End If
 
         ' The upstream curve is drawn first and wider, so the narrower downstream outline stays
         ' visible on top of it.
+        Dim upstreamPen As New Pen(Color.GreenYellow, 5) : Dim downstreamPen As New Pen(Color.Aqua, 2)
         Dim pU As Drawing2D.GraphicsPath = drawDeviceInTimeAmperesCurve(upstreamTimeAmperes, left, top, width, height)
-        g.DrawPath(New Pen(Color.GreenYellow, 5), pU)
+        g.DrawPath(upstreamPen, pU)
         g.FillPath(fillBrush, pU)
 
         If maUp > 0 Then
             pU = drawDeviceInTimeAmperesCurveEARTH(maUp, maTypeUp, left, top, width, height, RCDAdjustableSecUp)
 
-            g.DrawPath(New Pen(Color.GreenYellow, 5), pU)
+            g.DrawPath(upstreamPen, pU)
             g.FillPath(fillBrush, pU)
         End If
         pU = drawDeviceInTimeAmperesCurve(downstreamTimeAmperes, left, top, width, height)
-        g.DrawPath(New Pen(Color.Aqua, 2), pU)
+        g.DrawPath(downstreamPen, pU)
         g.FillPath(fillBrush, pU)
         If maDown > 0 Then
             pU = drawDeviceInTimeAmperesCurveEARTH(maDown, maTypeDown, left, top, width, height, RCDAdjustableSecDown)
-            g.DrawPath(New Pen(Color.Aqua, 2), pU)
+            g.DrawPath(downstreamPen, pU)
             g.FillPath(fillBrush, pU)
         End If
+        upstreamPen.Dispose() : downstreamPen.Dispose()
 
         ' Width and height minus 1 keep the border's right and bottom edges inside the bitmap.
         g.DrawRectangle(New Pen(Color.Black, 5), 0, 0, width + 150 - 1, height + 100 - 1)
+        labelFont.Dispose() : boldLabelFont.Dispose()
+        g.Dispose()
 
         Return pic
 
