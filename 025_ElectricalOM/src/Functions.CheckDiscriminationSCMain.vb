@@ -515,7 +515,7 @@ Partial Module Functions
                                 p_parall = p_supply.MainDb.ParallelSourcesCount
                             End If
                             If p_supply.EACProtectionDeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Fuse Then
-                                Return checkDesctiminationByCurve(p_supply.BackUpTimeAmperesCurveEarth, p2.TimeAmperesCurve, p_supply.EACProtectionDeviceIn.getIr(p_supply.EACdeviceSettings, True, True), p2.Inn, parent_Isc, CInt(p_parall), 1)
+                                Return checkDesctiminationByCurve(p_supply.BackUpTimeAmperesCurve, p2.TimeAmperesCurve, p_supply.EACProtectionDeviceIn.getIr(p_supply.EACdeviceSettings, True, True), p2.Inn, parent_Isc, CInt(p_parall), 1)
                             Else
                                 Return checkDesctiminationByCurve(p_supply.BackUpTimeAmperesCurve, p2.TimeAmperesCurve, p_supply.EACProtectionDeviceIn.getIr(p_supply.EACdeviceSettings, False, False), p2.Inn, parent_Isc, CInt(p_parall), 1)
                             End If
