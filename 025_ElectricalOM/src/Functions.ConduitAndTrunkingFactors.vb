@@ -731,7 +731,7 @@ Partial Module Functions
             ElseIf s1 <= 95.0 Then
                 factor = 230
             ElseIf s1 <= 120.0 Then
-                factor = 228
+                factor = 278
             ElseIf s1 <= 150.0 Then
                 factor = 343
             ElseIf s1 <= 185.0 Then
