@@ -149,7 +149,7 @@ Partial Module Functions
         ' Starting counts for m = 118. Each count is only ever raised below, never lowered, so
         ' these values are floors for the column lookup.
         b_groups = 2
-        c_groups = 2
+        c_groups = 1
         a_groups = 1
         ' For 119 and 120 the floors are larger. With few groups, the first column of those tables
         ' always applies. For example, m = 119 gives b_groups at least 6, which satisfies b_groups
@@ -705,7 +705,7 @@ Partial Module Functions
         ElseIf standard = "FleXbus" Then
             cg = 1
         ElseIf InstallationMethod = 23 Then
-            ' Only exact Double matches count here. A depth of 0.9, or 3.5, or 0.7 produced by
+            ' Below 3, only exact Double matches count here. A depth of 0.9, or 0.7 produced by
             ' arithmetic that does not land on the literal, matches no line and keeps the starting
             ' factor of 1. The tests are separate Ifs, but the depths are distinct, so at most one
             ' assigns.
@@ -719,7 +719,7 @@ Partial Module Functions
             If Depth = 1.75 Then cg = 0.93
             If Depth = 2 Then cg = 0.92
             If Depth = 2.5 Then cg = 0.9
-            If Depth = 3 Then cg = 0.89
+            If Depth >= 3 Then cg = 0.89
         ElseIf InstallationMethod = 24 Then
             If Depth = 0.5 Then cg = 1.02
             If Depth = 0.7 Then cg = 1
@@ -729,7 +729,7 @@ Partial Module Functions
             If Depth = 1.75 Then cg = 0.94
             If Depth = 2 Then cg = 0.93
             If Depth = 2.5 Then cg = 0.92
-            If Depth = 3 Then cg = 0.91
+            If Depth >= 3 Then cg = 0.91
         ElseIf InstallationMethod = 21 Then
             ' At depth 0.5 every conductor size gives 1. Depths of 3 or more fall into the last
             ' branch, and any other unlisted depth keeps 1.
