@@ -99,6 +99,8 @@ Partial Module Functions
                                     If row.Cells(column.Index).Value IsNot Nothing Then
                                         Dim txt As String = row.Cells(column.Index).Value.ToString
                                         CablesScheduleDwg.AddTextExcel(txt, False, xlrow.CreateCell)
+                                    Else
+                                        CablesScheduleDwg.AddTextExcel("", False, xlrow.CreateCell)
                                     End If
                                 End If
                             End If
@@ -115,6 +117,10 @@ Partial Module Functions
                 ElectricalOMCommon.Functions.OpenFileWebSiteProccess(file_out)
             End If
         Catch ex As Exception
+            If document IsNot Nothing Then document.Dispose()
+            If stream IsNot Nothing Then stream.Dispose()
+            given = Nothing
+            Throw
         End Try
     End Sub
 
