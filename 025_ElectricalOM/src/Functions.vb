@@ -322,7 +322,7 @@ Partial Module Functions
         Else
             Dim t As Double ' msec
             ef *= 1000
-            t = 0.15
+            t = 150
             Dim I As Double = 0
             Dim Ispec As Double = I
             If ef >= 5 * Ispec Then
@@ -426,12 +426,11 @@ Partial Module Functions
         ' This changes the UI culture of the calling thread, and the change stays after the method
         ' returns.
         System.Threading.Thread.CurrentThread.CurrentUICulture = culture
-        Dim ResourceManagerObj As System.Resources.ResourceManager = New System.Resources.ResourceManager("ELECTRICAL2.Resources", GetType(System.Windows.Forms.Form).Assembly)
+        Dim ResourceManagerObj As System.Resources.ResourceManager = New System.Resources.ResourceManager("ELECTRICAL2.Resources", System.Reflection.Assembly.GetExecutingAssembly())
         Dim ResourceSetObj As System.Resources.ResourceSet
         Dim EnumeratorObj As System.Collections.IDictionaryEnumerator
-        ' Parent cultures are not tried, and an unloaded set is not created, so only a resource
-        ' set for this exact culture is used.
-        ResourceSetObj = ResourceManagerObj.GetResourceSet(System.Threading.Thread.CurrentThread.CurrentUICulture, False, False)
+        ' Parent cultures are not tried, so only a resource set for this exact culture is used.
+        ResourceSetObj = ResourceManagerObj.GetResourceSet(System.Threading.Thread.CurrentThread.CurrentUICulture, True, False)
         EnumeratorObj = ResourceSetObj.GetEnumerator()
         While EnumeratorObj.MoveNext()
             Dim ObjDictionaryEntry As System.Collections.DictionaryEntry = EnumeratorObj.Current
