@@ -134,6 +134,9 @@ Partial Public Class HLSWSchedule
         Dim tpn As Boolean = XrTableCell72.Report.GetCurrentColumnValue("tpn")
 
 
+        'Hide always the original detail band
+        Detail2.Visible = False
+
         If Is3Ph Then
 
             Dim way = XrTableCell72.Report.GetCurrentColumnValue("Way")
@@ -214,8 +217,6 @@ Partial Public Class HLSWSchedule
                 End If
             End If
 
-            'Hide always the original detail band
-            Detail2.Visible = False
             If Not nextphase Is Nothing AndAlso nextphase = "L1" Then
                 ' A three-phase group takes three rows, so the page breaks before its L1 row
                 ' rather than splitting the group. With a limit of 20 and 18 rows used, 18 + 3 >
