@@ -100,7 +100,7 @@ Partial Class HeaderReport
         ' Detail
         ' 
         Detail.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {XrLabel24, XrLabel15, XrLabel26, XrLabel27, XrLabel14, XrLabel25})
-        Detail.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Visible", "[Stage] != ''" & vbLf)})
+        Detail.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Visible", "[Stage] != '' Or [Status] != '' Or [Scenario] != ''" & vbLf)})
         Detail.FillEmptySpace = True
         Detail.HeightF = 85.45812F
         Detail.Name = "Detail"
