@@ -6,7 +6,7 @@ Public NotInheritable Class HttpV2
 
     'form post to url
     Public Shared Function Post(ByVal uri As String, ByVal pairs As Specialized.NameValueCollection) As String
-        ' Every failure returns "", so callers cannot tell an error from an empty response.
+        ' Failures propagate to the caller as exceptions.
         Try
             Dim responseBytes As Byte() = Nothing
             Using webClient As New WebClient()
@@ -15,7 +15,7 @@ Public NotInheritable Class HttpV2
             ' Decoded as UTF-8 whatever charset the response declares.
             Post = System.Text.Encoding.UTF8.GetString(responseBytes)
         Catch
-            Return ""
+            Throw
         End Try
     End Function
 End Class
