@@ -20,6 +20,7 @@ Public Class InstallationMethodSelector
         Me.SetLang()
         _CableCodes = CableCodes
         Categories.Clear()
+        CableConditionsIndex.Clear()
         _Phase = phase
         Dim tmp As List(Of Integer) = New List(Of Integer)
 
@@ -29,7 +30,7 @@ Public Class InstallationMethodSelector
 
                 ' The first matching cable seeds Categories. Each later cable narrows it to the
                 ' categories both share, e.g. {1,2,3} and {2,3,5} give {2,3}.
-                If Categories.Count = 0 Then
+                If CableConditionsIndex.Count = 1 Then
                     For Each item In CType(cables(key)("categories"), System.Collections.IEnumerable)
                         Dim cc As Integer = item
                         Dim toAdd As Boolean = True
@@ -72,6 +73,7 @@ Public Class InstallationMethodSelector
             End If
         Next
 
+        ComboBoxMethodCategory.Items.Clear()
         If lang = "_en" Then
             ComboBoxMethodCategory.Items.Add("All methods")
             For Each cat In Categories
@@ -137,7 +139,7 @@ Public Class InstallationMethodSelector
             ' The first cable seeds the list. Each later cable keeps only its own codes whose id
             ' matches an id or m_id already in the list, so the list ends as the methods shared by
             ' every cable, expressed in the last cable's info codes.
-            If Method_Codes.Count = 0 Then
+            If index = CableConditionsIndex(0) Then
                 Method_Codes.AddRange(method_list.ToArray)
             Else
                 Dim ll As New List(Of String)
