@@ -54,6 +54,13 @@ Public NotInheritable Class DeviceInConverter
 
 
         Public Overrides Function EditValue(ByVal context As ITypeDescriptorContext, ByVal provider As IServiceProvider, ByVal value As Object) As Object
+            Dim m As main = Nothing
+            Dim _ptr As Guid = Guid.Empty
+            Dim _ptr_layout As Guid = Guid.Empty
+            Dim _undo_number As Integer
+            Dim _redraw_disabled As Boolean = False
+            Dim _layout_disabled As Boolean = False
+            Dim _undo_open As Boolean = False
             Try
                 Dim editorService As IWindowsFormsEditorService = CType(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService)
                 If (editorService IsNot Nothing) Then
@@ -67,7 +74,7 @@ Public NotInheritable Class DeviceInConverter
                     End If
                     Dim parentelement As element = intermediate_dev.element
                     Dim i As New CircuitDetailsPDSelection
-                    Dim m As main = CType(intermediate_dev.element.___main, main)
+                    m = CType(intermediate_dev.element.___main, main)
                     i.ProtectiveDeviceSelectorControl1.Init(m, 1, parentelement.DC, _
                                                  parentelement.getVoltsForPDSelection(), parentelement._CPDPoles, _
                                                             parentelement.DeviceInSC, _
@@ -77,19 +84,22 @@ Public NotInheritable Class DeviceInConverter
                     If i.ShowDialog() = DialogResult.OK Then
                         'make an undo procedure for the new CPD device
                         m.Cursor = Cursors.WaitCursor
-                        Dim _ptr As New Guid
-                        Dim _ptr_layout As New Guid
+                        _ptr = New Guid
+                        _ptr_layout = New Guid
                         _ptr = m.__schematics_control._ptr_root.DisableRedraw
+                        _redraw_disabled = True
                         _ptr_layout = m.__schematics_control._ptr_root.DisableLayout
+                        _layout_disabled = True
                         Dim adjust_layouts_list As New List(Of LayoutOM)
                         If parentelement.Parent IsNot Nothing Then
                             ' The list keeps each layout once even if several paths add it.
                             If Not adjust_layouts_list.Contains(parentelement.Parent.ExtendedTag) Then adjust_layouts_list.Add(parentelement.Parent.ExtendedTag)
                         End If
-                        Dim _undo_number As Integer
+                        _undo_number = 0
                         ' The undo step opens before any field of the element changes and closes
                         ' only after the layouts have run, so all of these land in one undo entry.
                         _undo_number = m.BeginUndo("Property protective device edit", True, False)
+                        _undo_open = True
                         ' Unticking only turns the device off. The previously chosen device,
                         ' settings and poles stay on the element.
                         If Not i.CheckBoxUse.Checked Then
@@ -122,6 +132,7 @@ Public NotInheritable Class DeviceInConverter
                         ' Layout is re-enabled before the collected layouts run, and redraw is
                         ' re-enabled last with the token taken at the start.
                         m.__schematics_control._ptr_root.EnableLayout(_ptr_layout)
+                        _layout_disabled = False
                         For Each _layout As LayoutOM In adjust_layouts_list
                             ' An extension board lays out its upstream board instead of itself.
                             If _layout._acting_extension Then
@@ -130,6 +141,7 @@ Public NotInheritable Class DeviceInConverter
                             _layout._RunLayout()
                         Next
                         m.EndUndo(_undo_number)
+                        _undo_open = False
                         ' The bypass flag covers only the synthetic reselection of the current
                         ' node.
                         m.BypasCircuitDetails = True
@@ -138,6 +150,7 @@ Public NotInheritable Class DeviceInConverter
                         m.updatecalcs(False)
                         m.is_save()
                         m.__schematics_control._ptr_root.EnableRedraw(_ptr, True)
+                        _redraw_disabled = False
                         m.Cursor = Cursors.Default
 
                     End If
@@ -147,9 +160,16 @@ Public NotInheritable Class DeviceInConverter
 
                 End If
             Catch ex As Exception
-                ' Do nothing 
+                ' An edit that had started is closed and restored before the error is passed on.
+                If _redraw_disabled Then
+                    If _layout_disabled Then m.__schematics_control._ptr_root.EnableLayout(_ptr_layout)
+                    If _undo_open Then m.EndUndo(_undo_number)
+                    m.__schematics_control._ptr_root.EnableRedraw(_ptr, True)
+                    m.Cursor = Cursors.Default
+                    Throw
+                End If
             End Try
-            ' Reached when the editor service is missing or any step above throws.
+            ' Reached when the editor service is missing or a step before the edit starts throws.
             Return Nothing
 
         End Function
