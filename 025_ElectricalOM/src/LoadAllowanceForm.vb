@@ -104,6 +104,8 @@ Public Class LoadAllowanceForm
         Try
             LoadAllowanceAlarm.SaveToRegistry()
         Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         End Try
         ' Set before closing so FormClosed sees OK and keeps the edited settings instead of
         ' restoring the ones the form opened with.
