@@ -106,7 +106,7 @@ Public Class LoadDensitySummaryPerFloorLevel
                             currentDensity = LoadDensityRow.Density
                             Exit For
                         End If
-                        currentColumnID += 0.1
+                        currentColumnID += 1
                     Next
 
                     row2(DataGridView.ColumnCount - 1) = Math.Round(LoadDensityRow.VA / 1000, 2)
@@ -118,6 +118,7 @@ Public Class LoadDensitySummaryPerFloorLevel
                     Else
                         row2(DataGridView.ColumnCount - 5) = "-"
                     End If
+                    FloorNode.Nodes.Add(row2)
                 Next
             Next
         Next
@@ -161,7 +162,7 @@ Public Class LoadDensitySummaryPerFloorLevel
         Dim ExcelExport As New ReportFromExcel With {.ExcelTemplateType = ReportFromExcel.EnumExcelTemplateType.HL_LOADDENSITY_FLD,
             .SkipFrame = True,
             .ForceFile = ElectricalOMCommon.Electrical2OMeditionFunctions.WORKING_PATH + "FLD_EOM.xlsx",
-            .FLD_DataGrid = DataGridView1,
+            .FLD_DataGrid = DataGridView,
             ._main = _main
         }
 
