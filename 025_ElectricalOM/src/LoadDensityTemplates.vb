@@ -50,8 +50,10 @@ Public Class LoadDensityTemplates
                 If IsSystem(TreeView1.SelectedNode) Then
                     Exit Sub
                 Else
-                    TreeView1.SelectedNode.Tag.Add(new_x)
-                    TreeView1.SelectedNode.Nodes.Add(new_t)
+                    Dim target_t As TreeNode = TreeView1.SelectedNode
+                    If target_t.Name = "T" Then target_t = target_t.Parent
+                    target_t.Tag.Add(new_x)
+                    target_t.Nodes.Add(new_t)
                 End If
             Else
                 TreeView1.Nodes.Add(new_t)
@@ -317,6 +319,8 @@ Public Class LoadDensityTemplates
                             If Not exists_already Then
                                 t2.Remove()
                                 t.Parent.Nodes.Add(t2)
+                                CType(t2.Tag, XElement).Remove()
+                                t.Parent.Tag.Add(t2.Tag)
                                 l_rem.Add(t2)
                             Else : t2.Remove()
 
@@ -381,6 +385,8 @@ Public Class LoadDensityTemplates
                         root2.Remove()
                         If new_add Then
                             root.Nodes.Add(root2)
+                            CType(root2.Tag, XElement).Remove()
+                            root.Tag.Add(root2.Tag)
                         End If
 
                         Exit While
@@ -671,6 +677,7 @@ Public Class LoadDensityTemplates
             If MessageBox.Show("This will replace the existing list. Please confirm", "Warning", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.OK Then
                 ' The chosen file overwrites the data file before reloading, so the replace is on
                 ' disk at once. IDs are kept, since nothing else is loaded beside them.
+                Dim check As XDocument = XDocument.Load(d.FileName)
                 IO.File.Copy(d.FileName, file, True)
                 LoadTypes(Nothing, True)
                 SetSave()
@@ -711,6 +718,7 @@ Public Class LoadDensityTemplates
             FixXelementGuid(n)
 
             If TreeView1.SelectedNode Is Nothing Then
+                If copy_x.Name <> "C" Then Exit Sub
 
                 Dim t As New TreeNode
                 t.Text = tx
@@ -728,6 +736,9 @@ Public Class LoadDensityTemplates
             ' Pasting writes every pending edit to the data file, not only the paste, because the
             ' reload below reads from that file.
             Save()
+
+            Dim copy_path As List(Of Integer) = Nothing
+            If copy_x.TreeView IsNot Nothing AndAlso Not IsSystem(copy_x) Then copy_path = GetIndexPath(copy_x)
 
             Dim l As New List(Of TreeNode)
 
@@ -748,6 +759,11 @@ Public Class LoadDensityTemplates
             ' The pasted element was only added to the XML, so the tree is rebuilt from the file
             ' just written. This reload is what creates the nodes for a paste into a category.
             LoadTypes()
+
+            If copy_path IsNot Nothing Then
+                Dim reloaded As TreeNode = GetNodeAtPath(copy_path)
+                If reloaded IsNot Nothing Then copy_x = reloaded
+            End If
 
             ' The first top node is skipped and matching is by text. If several nodes carry the
             ' pasted name, the last one visited stays selected.
@@ -778,6 +794,26 @@ Public Class LoadDensityTemplates
             Next
         End If
     End Sub
+
+    Private Function GetIndexPath(n As TreeNode) As List(Of Integer)
+        Dim p As New List(Of Integer)
+        While n IsNot Nothing
+            p.Insert(0, n.Index)
+            n = n.Parent
+        End While
+        Return p
+    End Function
+
+    Private Function GetNodeAtPath(p As List(Of Integer)) As TreeNode
+        Dim nodes As TreeNodeCollection = TreeView1.Nodes
+        Dim n As TreeNode = Nothing
+        For Each i As Integer In p
+            If i < 0 OrElse i >= nodes.Count Then Return Nothing
+            n = nodes(i)
+            nodes = n.Nodes
+        Next
+        Return n
+    End Function
 
     Sub FixXelementGuid(x As XElement)
         If x.Attribute("ID") IsNot Nothing Then x.Attribute("ID").Value = getGUID(False)
