@@ -286,6 +286,7 @@ Partial Public Class main
 
         ' The dialog's reference back to this form is dropped once it has closed.
         _cablesede._main = Nothing
+        _cablesede.Dispose()
 
     End Sub
 
@@ -330,6 +331,7 @@ Partial Public Class main
         End If
 
         _cablesede._main = Nothing
+        _cablesede.Dispose()
     End Sub
 
     ''' <summary>
