@@ -24,14 +24,16 @@ Partial Public NotInheritable Class DaytimeClient
     Private Shared Function QueryDaytimeServer(ByVal host As String) As DateTime
         Dim response As String
         Try
-            Dim tcpClient As New System.Net.Sockets.TcpClient()
-            tcpClient.Connect(host, 13)
-            Dim reader As New System.IO.StreamReader(tcpClient.GetStream())
-            ' Taken when the stream opens, before waiting on the reply.
-            hnt = DateTime.UtcNow
-            ' Reads until the server closes the connection.
-            response = reader.ReadToEnd()
-            reader.Close()
+            Using tcpClient As New System.Net.Sockets.TcpClient()
+                tcpClient.Connect(host, 13)
+                Using reader As New System.IO.StreamReader(tcpClient.GetStream())
+                    ' Taken when the stream opens, before waiting on the reply.
+                    hnt = DateTime.UtcNow
+                    ' Reads until the server closes the connection.
+                    response = reader.ReadToEnd()
+                    reader.Close()
+                End Using
+            End Using
         Catch ex As System.Net.Sockets.SocketException
             Debug.WriteLine(Strings.kgb(-1369598746) + host + Strings.kgb(-1369648859))
             Return DateTime.MinValue
