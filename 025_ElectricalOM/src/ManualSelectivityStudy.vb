@@ -782,7 +782,7 @@ Public Class ManualSelectivityStudy
     Private Sub ToolStripButtonOptions_Click(sender As Object, e As EventArgs) Handles ToolStripButtonOptions.Click
         Dim active = TryCast(ToolStripComboBoxActiveStudy.SelectedItem, SelectivityStudy)
         If active IsNot Nothing Then
-            Dim dg As New ManualSelectivityStudyOptions
+            Using dg As New ManualSelectivityStudyOptions
             dg.TextBoxDate.Text = active.StudyDate
             dg.TextBoxNotes.Text = active.Notes
             dg.TextBoxStudy.Text = active.Description
@@ -822,6 +822,7 @@ Public Class ManualSelectivityStudy
                     Me.RefreshViewer()
                 End If
             End If
+            End Using
 
         End If
     End Sub
