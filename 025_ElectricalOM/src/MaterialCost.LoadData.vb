@@ -83,9 +83,9 @@ Partial Public Class MaterialCost
         ListBox1.Items.Clear()
         Try
             XMLDoc.Load(path)
-        Catch ex As Exception
-            ' Any load failure, whether the file is missing or malformed, replaces it with a
-            ' single "Default" list and saves that over path.
+        Catch ex As Exception When Not System.IO.File.Exists(path)
+            ' A missing file is replaced with a single "Default" list saved to path. Other load
+            ' failures propagate, so an existing file is never overwritten.
             XMLDoc.LoadXml("<?xml version=""1.0"" encoding=""utf-8"" ?>" &
                            "<MaterialCosts>" &
                            "<MaterialCost name=""Default"" isDefault=""True""></MaterialCost>" &
