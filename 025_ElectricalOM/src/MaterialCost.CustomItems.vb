@@ -8,6 +8,10 @@ Partial Public Class MaterialCost
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
+        If ListBox1.SelectedItem Is Nothing Then
+            MessageBox.Show("Please choose a record first", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
         Dim node As String
         For Each node In XMLNodesListItems.Keys
             If XMLNodesListItems(node).Attributes("isDefault").Value = "True" Then
