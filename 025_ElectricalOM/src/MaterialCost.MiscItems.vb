@@ -302,7 +302,7 @@ Partial Public Class MaterialCost
             Exit Sub
         End If
 
-        Dim saveDialog As New SaveFileDialog()
+        Using saveDialog As New SaveFileDialog()
         saveDialog.Title = "Export Items"
         saveDialog.Filter = "XML Files (*.xml)|*.xml"
 
@@ -341,10 +341,10 @@ Partial Public Class MaterialCost
                 attribute.Value = row.Cells(4).Value
                 miscNode.Attributes.Append(attribute)
                 attribute = exportDoc.CreateAttribute("price")
-                attribute.Value = row.Cells(5).Value
+                attribute.Value = Convert.ToString(row.Cells(5).Value, Globalization.CultureInfo.InvariantCulture)
                 miscNode.Attributes.Append(attribute)
                 attribute = exportDoc.CreateAttribute("quantity")
-                attribute.Value = row.Cells(6).Value
+                attribute.Value = Convert.ToString(row.Cells(6).Value, Globalization.CultureInfo.InvariantCulture)
                 miscNode.Attributes.Append(attribute)
                 attribute = exportDoc.CreateAttribute("report")
                 attribute.Value = row.Cells(7).Value
@@ -356,6 +356,7 @@ Partial Public Class MaterialCost
 
             exportDoc.Save(filePath)
         End If
+        End Using
 
     End Sub
 
@@ -518,7 +519,7 @@ Partial Public Class MaterialCost
         ' Column 3 is the "..." button. A RowIndex of -1 is the header.
         If e.ColumnIndex = 3 AndAlso e.RowIndex >= 0 Then
 
-            Dim tempForm As New EquipmentTagTemplates
+            Using tempForm As New EquipmentTagTemplates
 
             If tempForm.ShowDialog(Me) = DialogResult.OK Then
 
@@ -529,6 +530,7 @@ Partial Public Class MaterialCost
                     DataGridMisc.Rows(e.RowIndex).Cells(2).Value = tempForm.TreeView1.SelectedNode.Tag.Attribute("Name").Value 'this is the node name
                 End If
             End If
+            End Using
         End If
 
     End Sub
@@ -553,6 +555,10 @@ Partial Public Class MaterialCost
             'Update Event Index
             DataGridMisc.Rows(newIndex).Cells(i).Value = currentRow(i)
         Next
+
+        Dim existingTag As Object = existingRow.Tag
+        existingRow.Tag = DataGridMisc.Rows(newIndex).Tag
+        DataGridMisc.Rows(newIndex).Tag = existingTag
 
         'Fix guid index problem for data collection
         RearrangeXmlMiscNodes()
