@@ -26,11 +26,12 @@ Public Class MaxCableTempSelector
 
     Private Sub MaxCableTempSelector_Load(sender As Object, e As EventArgs) Handles Me.Load
         SetLang()
+        NumericUpDown1.Enabled = CheckBox1.Checked
     End Sub
 
     ''' <summary>
-    ''' The designer leaves the number box enabled, and this handler only runs on a toggle, so at
-    ''' load the box is enabled while the checkbox is unticked.
+    ''' The designer leaves the number box enabled, and this handler only runs on a toggle, so the
+    ''' load handler sets the box's initial state from the checkbox.
     ''' </summary>
     Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
         NumericUpDown1.Enabled = CheckBox1.Checked
