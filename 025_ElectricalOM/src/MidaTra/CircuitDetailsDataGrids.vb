@@ -615,7 +615,7 @@ CableCoresToolStripMenuItem.Click, CableSizeToolStripMenuItem.Click,
             End If
         Next
 
-        If Not _return Then
+        If Not _return AndAlso Not first Then
 
             ' Layout is re-enabled before redraw, the reverse of the order in which they were
             ' disabled.
