@@ -117,7 +117,7 @@ Module load_doncaster_cables
         cable_data("armourSections2core").add(25.0, 16.0)
 
         cable_data.Add("k_CPC_ARMOUR", 115)
-        cable_data.Add("temp_CPC_ARMOUR", Cable_Working_Temp.ARMOUR_XLPE)
+        cable_data.Add("temp_CPC_ARMOUR", Cable_Working_Temp.ARMOUR_PVC)
 
         ' The neutral armour set uses armourSections1coreN, while the CPC set above uses
         ' armourSections2core. Each set has its own coefficients, k value and temperature entry.
