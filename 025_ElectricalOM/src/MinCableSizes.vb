@@ -75,8 +75,8 @@ Public Class MinCableSizes
 
         For Each e As XElement In imported.Elements("MinCableSize")
             Dim m As XElement = (From d As XElement In existing.Elements("MinCableSize")
-                                 Where d.Attribute("phase").Value = e.Attribute("phase").Value AndAlso
-                                       d.Attribute("id").Value = e.Attribute("id").Value).FirstOrDefault
+                                 Where d.@phase = e.@phase AndAlso
+                                       d.@id = e.@id).FirstOrDefault
             If m Is Nothing Then
                 existing.Add(New XElement(e))
             Else
