@@ -1191,6 +1191,7 @@ Public Module MobileEOMFunctions
             ' Kind "0" resets only kinds of 100 and above, which are the switchboard-type kinds.
             ' Kinds below 100 keep their value.
             If db_node._kind >= 100 Then SetValueAndRecordChange(db_node._kind, "0", changes)
+            SetValueAndRecordChange(db_node._isSplitDB, False, changes) : SetValueAndRecordChange(db_node._isSwitchBoard, False, changes)
         ElseIf ChildXMLNode.Attribute("Kind").Value = "1" Then
             SetValueAndRecordChange(db_node._kind, "0", changes)
             SetValueAndRecordChange(db_node._isSplitDB, True, changes)
@@ -1398,6 +1399,7 @@ Public Module MobileEOMFunctions
         ' A device reporting 0 for IDn gets the 30 default.
         If element_node._IDn_RCD = 0 Then element_node._IDn_RCD = 30
 
+        SetValueAndRecordChange(element_node.useCPD, ChildXMLNode.Attribute("UseDevice").Value, changes)
         If ChildXMLNode.Attribute("RCDClass") IsNot Nothing Then
             If element_node.use_rcd Then
                 SetValueAndRecordChange(element_node.rcd_classification_type, ChildXMLNode.Attribute("RCDClass").Value, changes)
@@ -1407,7 +1409,6 @@ Public Module MobileEOMFunctions
             End If
         End If
 
-        SetValueAndRecordChange(element_node.useCPD, ChildXMLNode.Attribute("UseDevice").Value, changes)
         SetValueAndRecordChange(element_node.DescriptionNoPrefix, ChildXMLNode.Attribute("Description").Value, changes)
         If ChildXMLNode.Attribute("Prefix") IsNot Nothing Then SetValueAndRecordChange(element_node.PlanPrefix, ChildXMLNode.Attribute("Prefix").Value, changes)
 
@@ -1488,8 +1489,9 @@ Public Module MobileEOMFunctions
                 Try
                     InitVariables.LastDir = IO.Path.GetDirectoryName(mfile)
                     ' Failure to remember the last folder is ignored.
-                    Dim AppsKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Functions.regPathToMyApp & "\" & "Settings", True)
-                    AppsKey.SetValue("LastDir", InitVariables.LastDir)
+                    Using AppsKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Functions.regPathToMyApp & "\" & "Settings", True)
+                        AppsKey.SetValue("LastDir", InitVariables.LastDir)
+                    End Using
 
                 Catch ex As Exception
                 End Try
@@ -1589,19 +1591,23 @@ Public Module MobileEOMFunctions
             If node.Nodes.Count > 0 Then is_update = True : Exit For
         Next
         With new_main.__schematics_control._ptr_root
+            Dim dguid As Guid
+            Dim lguid As Guid
+            Dim ts As Boolean = new_main.TreeView1.SkipTreeSelectEvent
+            Dim tree_updating As Boolean = False
+            Dim finalizing As Boolean = False
             Try
                 ' The sync must start before any node is touched, so that the snapshot shows the
                 ' project as it was.
                 If is_update Then MEOM_BeginSync(new_main, source)
-                Dim lguid As Guid
                 ' Layout is disabled only for a fresh build. Updates keep their layout so that
                 ' pages and positions survive.
                 If Not is_update Then lguid = .DisableLayout()
-                Dim dguid As Guid = .DisableRedraw()
+                dguid = .DisableRedraw()
                 Dim SUPPLIES As New List(Of supply)
                 MobileEOMElements = New List(Of element)
                 Dim XMLNodeProject As XElement = XMLDoc.Root
-                new_main.TreeView1.BeginUpdate()
+                new_main.TreeView1.BeginUpdate() : tree_updating = True
                 Dim supply_node As supply
                 Dim exists As Boolean
                 ' The first top node is the supply. It is reused when present.
@@ -1625,7 +1631,6 @@ Public Module MobileEOMFunctions
                     Functions._MainForm.SplashScreenManager1.CloseWaitForm()
                 End If
                 Functions._MainForm.SplashScreenManager1.ShowWaitForm()
-                Dim ts As Boolean = new_main.TreeView1.SkipTreeSelectEvent
                 ' Tree selection events are skipped while nodes are added. The previous setting is
                 ' put back afterwards.
                 new_main.TreeView1.SkipTreeSelectEvent = True
@@ -1663,12 +1668,27 @@ Public Module MobileEOMFunctions
                     If Issn <= 30 Then fc.InstallationMethodComply = True
                 Next
                 GlobalData.UnderMobileEOMImporting = False
-                new_main.TreeView1.EndUpdate()
+                new_main.TreeView1.EndUpdate() : tree_updating = False
                 If Not is_update Then .EnableLayout(lguid)
                 If Functions._MainForm.SplashScreenManager1.IsSplashFormVisible Then
                     Functions._MainForm.SplashScreenManager1.CloseWaitForm()
                 End If
+                finalizing = True
                 FinalizeMobileEOMImport(new_main, dguid, SUPPLIES, source, is_update)
+            Catch
+                ' A failure before the layouts are built puts the tree, layout, redraw, import flag
+                ' and wait form back, and the error is passed on.
+                If Not finalizing Then
+                    If tree_updating Then new_main.TreeView1.EndUpdate()
+                    new_main.TreeView1.SkipTreeSelectEvent = ts
+                    GlobalData.UnderMobileEOMImporting = False
+                    .EnableLayout(lguid)
+                    If dguid <> Guid.Empty Then .EnableRedraw(dguid, True)
+                    If Functions._MainForm.SplashScreenManager1.IsSplashFormVisible Then
+                        Functions._MainForm.SplashScreenManager1.CloseWaitForm()
+                    End If
+                End If
+                Throw
             Finally
                 ' Always ends the sync, even when the import throws, so undo and module state are
                 ' never left open.
