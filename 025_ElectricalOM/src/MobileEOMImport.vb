@@ -614,9 +614,9 @@ Public Class MobileEOMImport
         Dim x As XElement = CType(db.Tag, XElement)
         list.Add("DB_" + x.Attribute("ID").Value)
         For Each n As TreeNode In db.Nodes
-            ' Any export node that has children is keyed as a board with DB_. Every leaf,
-            ' including spares and boards with no circuits, is keyed with ELEMENT_.
-            If n.Nodes.Count > 0 Then
+            ' Any export node that has children, and any board, is keyed as a board with DB_.
+            ' Every other leaf, including spares, is keyed with ELEMENT_.
+            If n.Nodes.Count > 0 OrElse CType(n.Tag, XElement).Name.LocalName = "DB" Then
                 GetAllMobileEOMKeys(n, list)
             Else
                 Dim xe As XElement = CType(n.Tag, XElement)
