@@ -29,8 +29,9 @@ Public Class NEC_USA_Cg
             Cg = Cg.Clone
         End If
 
-        Me.RadioButton1.Checked = Not Cg.UserDefined
-        Me.RadioButton2.Checked = Cg.UserDefined
+        Dim userDefined As Boolean = Cg.UserDefined
+        Me.RadioButton1.Checked = Not userDefined
+        Me.RadioButton2.Checked = userDefined
 
         Me.TextBoxNoThis.Text = Cg.NumThis
         Me.TextBoxNoOther.Text = Cg.NumOther
