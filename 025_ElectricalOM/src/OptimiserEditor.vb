@@ -149,9 +149,9 @@ Public Class OptimiserEditor
         End If
 
         Double.TryParse(string_editor.TextBoxVoc_STC.Text, value_double2)
-        ' The input voltage limit is shared across parallel modules, e.g. 60 V with 2 in parallel
+        ' The input voltage limit is shared across series modules, e.g. 60 V with 2 in series
         ' allows 30 V per module.
-        If value_double2 > Opt.OptVocIn / Opt.NoModParallel Then
+        If value_double2 > Opt.OptVocIn / Opt.NoModSeries Then
             TextBoxOptVocIn.BackColor = Color.Red
         Else
             TextBoxOptVocIn.BackColor = Color.White
