@@ -285,6 +285,7 @@ Partial Public Class OptionsNew
 
         End If
         PageRenameForm.setFrameToPic(block.ToDocument(), PictureBoxFrame)
+        vdComponent.Dispose()
     End Sub
 
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
