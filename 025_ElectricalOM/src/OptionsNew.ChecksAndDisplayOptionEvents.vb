@@ -167,7 +167,7 @@ Partial Public Class OptionsNew
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabelCPCNonArmour.LinkClicked
-        Dim f As New DefaultSeparateCPCOptions
+        Using f As New DefaultSeparateCPCOptions
         f.SetRadios(GlobalData.SeparateCPCDefaultSizeNonArmour)
         ' The first radio is relabelled with the table of the current regulation instead of a
         ' fixed text.
@@ -186,10 +186,11 @@ Partial Public Class OptionsNew
             LinkLabelCPCNonArmour.Text = getSepCPCTextOption(GlobalData.SeparateCPCDefaultSizeNonArmour)
             LinkLabelCPCNonArmour.Tag = CInt(GlobalData.SeparateCPCDefaultSizeNonArmour)
         End If
+        End Using
     End Sub
 
     Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabelCPCArmour.LinkClicked
-        Dim f As New DefaultSeparateCPCOptions
+        Using f As New DefaultSeparateCPCOptions
         f.SetRadios(GlobalData.SeparateCPCDefaultSizeArmour)
         f.RadioButton1.Text = getSepCPCTextOption(0)
         If f.ShowDialog(Me) = DialogResult.OK Then
@@ -205,6 +206,7 @@ Partial Public Class OptionsNew
             LinkLabelCPCArmour.Text = getSepCPCTextOption(GlobalData.SeparateCPCDefaultSizeArmour)
             LinkLabelCPCArmour.Tag = CInt(GlobalData.SeparateCPCDefaultSizeArmour)
         End If
+        End Using
     End Sub
 
     Private Sub Button13_Click(sender As Object, e As EventArgs) Handles ButtonRefreshSmall3ph.Click
