@@ -108,6 +108,9 @@ Partial Public Class OptionsNew
 
         ' Display the new form
         _exportComputerSettings.ShowDialog(Me)
+
+        ' A form shown with ShowDialog is hidden, not disposed, when it closes.
+        _exportComputerSettings.Dispose()
     End Sub
 
     ''' <summary>
