@@ -253,9 +253,9 @@ Public Class PDEOMCPDMaping
             End If
         End If
         '--- breaking capacity, for example 6kA
-        Dim kaMatch = System.Text.RegularExpressions.Regex.Match(pd_key, "(\d+)\s*kA", RegexOptions.IgnoreCase)
+        Dim kaMatch = System.Text.RegularExpressions.Regex.Match(pd_key, "(\d+(?:\.\d+)?)\s*kA", RegexOptions.IgnoreCase)
         If kaMatch.Success Then
-            Dim wanted As Double = CDbl(kaMatch.Groups(1).Value)
+            Dim wanted As Double = Double.Parse(kaMatch.Groups(1).Value, Globalization.CultureInfo.InvariantCulture)
             Dim ratedKAs As New List(Of Double)
             For Each ka In f.Elements
                 ' Only plain numeric KA_415 values on the family's child elements count. Invariant
@@ -267,10 +267,10 @@ Public Class PDEOMCPDMaping
                     End If
                 End If
             Next
-            Dim refaccMatch = System.Text.RegularExpressions.Regex.Match(familyText, "(\d+)\s*kA", RegexOptions.IgnoreCase)
+            Dim refaccMatch = System.Text.RegularExpressions.Regex.Match(familyText, "(\d+(?:\.\d+)?)\s*kA", RegexOptions.IgnoreCase)
             If refaccMatch.Success Then
                 'the family name may state a breaking capacity too
-                ratedKAs.Add(CDbl(refaccMatch.Groups(1).Value))
+                ratedKAs.Add(Double.Parse(refaccMatch.Groups(1).Value, Globalization.CultureInfo.InvariantCulture))
             End If
             If ratedKAs.Contains(wanted) Then
                 score += 2
