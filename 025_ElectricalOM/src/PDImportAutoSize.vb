@@ -236,6 +236,7 @@ Module PDImportAutoSize
     Private Sub DoneCircuit(ed As FinalCircuitEditor, apply As Boolean)
         If apply Then ed._Button1_Click(Nothing, Nothing, False)
         ed.FromMinCableSizesUpdate = False
+        ed.FromCableChange = False
     End Sub
 
     ''' <summary>Resizes the cable of the item to the smallest cable with franction conductor
