@@ -164,7 +164,7 @@ g0:
                                             End If
                                         End If
                                     Next
-                                    If Not bGood Then
+                                    If Not bFamely AndAlso Not Array.Exists(rcdsensetivity, Function(sv) PDstring.Contains(sv)) Then
                                         PDstring &= "30ma"
                                         For Each s In rcdsensetivity
                                             If PDstring.Contains(s) Then
@@ -185,7 +185,7 @@ g0:
                                         End If
                                     End If
                                 Next
-                                If Not bGood Then
+                                If Not bFamely AndAlso Not Array.Exists(rcdsensetivity, Function(sv) PDstring.Contains(sv)) Then
                                     PDstring &= "30ma"
                                     For Each s In rcdsensetivity
                                         If PDstring.Contains(s) Then
@@ -240,7 +240,6 @@ g0:
                                             sSubFamely = True
                                             Exit For
                                         End If
-                                        Exit For
                                     Next
                                 End If
                             End If
@@ -478,7 +477,7 @@ g0:
                                   i = 1
                               ElseIf r1.Phase = PDPhase.L2 And r2.Phase = PDPhase.L3 Then
                                   i = -1
-                              ElseIf r1.Phase = PDPhase.L3 Then
+                              ElseIf r1.Phase = PDPhase.L3 And r2.Phase = PDPhase.L2 Then
                                   i = 1
                               Else : i = 0
                               End If
