@@ -53,7 +53,7 @@ Partial Module PDimportFunctions
             System.IO.Directory.CreateDirectory(tempUnzippedFolder)
         End If
         Try
-            Dim zipFile As New Ionic.Zip.ZipFile(file)
+            Using zipFile As New Ionic.Zip.ZipFile(file)
             For Each entry As Ionic.Zip.ZipEntry In zipFile.Entries
                 ' Entries that would land outside the per-import folder are skipped silently. The
                 ' later load then fails if the expected document was among them.
@@ -61,7 +61,7 @@ Partial Module PDimportFunctions
                     entry.Extract(tempUnzippedFolder)
                 End If
             Next
-            zipFile.Dispose()
+            End Using
             XDOC = XDocument.Load(tempUnzippedFolder & _
                                                 SObs.UnObfuscateString("lxteuo gsDrm.nmcDnieoP"), LoadOptions.PreserveWhitespace)
             ' Namespace declarations are removed and every element is renamed to its local name.
@@ -416,7 +416,7 @@ Partial Module PDimportFunctions
                                     ' non-bypassed device. A bypassed device leaves info_info as
                                     ' Nothing, so it always ends up in mappings_items.
                                     If (dev_magn > 0) Then
-                                        Dim info_info As DeviceIn
+                                        Dim info_info As DeviceIn = Nothing
                                         If (Not bypassed) Then
                                             If (use_incomer) Then
                                                 info_info = CType(my_el, db).DeviceInIncomerSC
@@ -819,7 +819,7 @@ skipp:
                             If (s.Re_earth = 0.0) Then 'option to be removed
                                 Dim v_leg As Double = If(s.type = 1, s.VoltsPhase, get3PhVoltsFrom1Ph(s.VoltsPhase) / Math.Sqrt(3))
                                 Dim Zfault As Double = v_leg / (s.imax2 * 1000)
-                                s.Re_earth = Math.Round(s.pf1 * Zfault, 5)
+                                s.Re_earth = Math.Round(s.pf2 * Zfault, 5)
                                 s.Xe_earth = Math.Round(Math.Sqrt(Zfault * Zfault - s.Re_earth * s.Re_earth), 5)
                             End If
                             ' The supply editor runs hidden at 1×1. Its Isc calculation and OK are
@@ -1093,7 +1093,7 @@ skipp:
                                                     If (ss2.Re_earth = 0.0) Then 'option to be removed
                                                         Dim v_leg As Double = If(ss2.type = 1, ss2.VoltsPhase, get3PhVoltsFrom1Ph(ss2.VoltsPhase) / Math.Sqrt(3))
                                                         Dim Zfault As Double = v_leg / (ss2.imax2 * 1000)
-                                                        ss2.Re_earth = Math.Round(ss2.pf1 * Zfault, 5)
+                                                        ss2.Re_earth = Math.Round(ss2.pf2 * Zfault, 5)
                                                         ss2.Xe_earth = Math.Round(Math.Sqrt(Zfault * Zfault - ss2.Re_earth * ss2.Re_earth), 5)
                                                     End If
                                                     ss2.Text = PDEntity1.EOMPrefix
