@@ -112,11 +112,11 @@ Partial Module PDimportFunctions
                             End If
                         End If
 
-                        ' Every Amp setting in the element's current settings is set to its last
-                        ' value.
+                        ' When no setting was selected above, every Amp setting in the element's
+                        ' current settings is set to its last value.
                         Dim settings_container As List(Of ElectricalOMCommon.DeviceIn.DeviceSettingContainer) =
                             If(isIncomer, DirectCast(Eel, db).DeviceSettingsIncomer, Eel.DeviceSettings)
-                        If settings_container IsNot Nothing Then
+                        If Not SetSettings AndAlso settings_container IsNot Nothing Then
                             For Each SC In settings_container
                                 For Each S In SC.Settings
                                     If (S.SettingType = ElectricalOMCommon.DeviceIn.DeviceSetting.SettingTypes.LC) Then
