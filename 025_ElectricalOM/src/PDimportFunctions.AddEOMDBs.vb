@@ -181,7 +181,7 @@ Partial Module PDimportFunctions
                                     eom_destination.RefreshNote(False)
                                     element.SetNodeText(eom_destination, False, Nothing, False)
                                 End If
-                                If destination.DestinationLinks(0).IsDB Then
+                                If parent2 IsNot Nothing AndAlso destination.DestinationLinks(0).IsDB Then
                                     AddEOMDBs(parent2, eoms, destination.DestinationLinks(0), pdentities, new_main, multi_sources, visited, visitedPD)
                                 End If
                             Else
@@ -212,7 +212,7 @@ Partial Module PDimportFunctions
                                             eom_destination.RefreshNote(False)
                                             element.SetNodeText(eom_destination, False, Nothing, False)
                                         End If
-                                        If dest1.DestinationLinks(0).IsDB Then
+                                        If parent2 IsNot Nothing AndAlso dest1.DestinationLinks(0).IsDB Then
                                             AddEOMDBs(parent2, eoms, dest1.DestinationLinks(0), pdentities, new_main, multi_sources, visited, visitedPD)
                                         End If
 
@@ -227,7 +227,7 @@ Partial Module PDimportFunctions
                         Next
                     End If
                 Next
-            ElseIf entity.DestinationLinks.Count > 0 AndAlso (entity.EntityType = PDEntity.PDEntiryType.cable OrElse entity.IsMotorStarterWithCable OrElse (entity.EntityType = PDEntity.PDEntiryType.busbar AndAlso (entity.Source(0).EntityType = PDEntity.PDEntiryType.swb OrElse entity.Source(0).EntityType = PDEntity.PDEntiryType.ats OrElse entity.Source(0).EntityType = PDEntity.PDEntiryType.tapoff))) Then
+            ElseIf entity.DestinationLinks.Count > 0 AndAlso (entity.EntityType = PDEntity.PDEntiryType.cable OrElse entity.IsMotorStarterWithCable OrElse (entity.EntityType = PDEntity.PDEntiryType.busbar AndAlso entity.Source.Count > 0 AndAlso (entity.Source(0).EntityType = PDEntity.PDEntiryType.swb OrElse entity.Source(0).EntityType = PDEntity.PDEntiryType.ats OrElse entity.Source(0).EntityType = PDEntity.PDEntiryType.tapoff))) Then
                 ' Radial path: a cable, a motor starter with cable, or a busbar fed from a
                 ' switchboard, ATS or tap-off. The element mapped to the first destination is
                 ' used, falling back to the motor starter's own.
@@ -403,7 +403,7 @@ Partial Module PDimportFunctions
                                         dest_destination = dest_destination.DestinationLinks(0)
                                         Dim newpanel As db = eoms(dest_destination.Id)
 
-                                        If eom Is Nothing Then GoTo nextway
+                                        If newpanel Is Nothing Then GoTo nextway
                                         newpanel._useIncomerSC = eom._useCPD
                                         newpanel._PDSCIncomerId = eom._PDSCId
                                         If pd_sc IsNot Nothing AndAlso pd_sc.EntityType = PDEntity.PDEntiryType.busbar Then
