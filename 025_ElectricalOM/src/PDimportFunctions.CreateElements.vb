@@ -57,7 +57,6 @@ Partial Module PDimportFunctions
             SetWaitFormText("Preparing " & PDEntity.EOMDescription)
             eleire = New ElectricalOMCommon.element
             eleire.UseLimited = True
-            SetElementFromPDentity(eleire, PDEntity)
 
             SetFinalCircuitFromPDEntity(eleire, PDEntity)
 
@@ -89,6 +88,7 @@ Partial Module PDimportFunctions
                     ElementParent.Add(PDEntity.Id, s.Id)
                 End If
             End If
+            SetElementFromPDentity(eleire, PDEntity)
         End If
 
         Return eleire
@@ -210,10 +210,10 @@ Partial Module PDimportFunctions
                             PDEntity.SetProtectiveDeviceDetails(pd, db, True, 0, fndProtected)
                         End If
                         ' fndProtected changes only through the last argument of
-                        ' SetProtectiveDeviceDetails. While it stays False, the loop stops after
-                        ' the first link.
-                        If Not fndProtected Then Exit For
+                        ' SetProtectiveDeviceDetails. Once it is True, the loop stops after
+                        ' that link.
                         lastLinkProtected = downstreamconnection
+                        If fndProtected Then Exit For
                     Next
                 End If
                 If fndProtected Then
@@ -292,7 +292,7 @@ Partial Module PDimportFunctions
 
                 End Try
                 Try
-                    db._TransformerCosf = 1 / CDbl(pd.x.Element("InLineTransformerXr").Value)
+                    If CDbl(pd.x.Element("InLineTransformerXr").Value) > 0 Then db._TransformerCosf = 1 / CDbl(pd.x.Element("InLineTransformerXr").Value)
                 Catch ex As Exception
 
                 End Try
