@@ -284,6 +284,7 @@ Partial Module PDimportFunctions
                     If Not useManualLoad AndAlso (currLoad = 0 OrElse c.EntityType = PDEntiryType.motor) Then
                         If Not x.Element("Rating") Is Nothing Then
                             ctiRating = (CDbl(x.Element("Rating")))
+                            Amps = ctiRating
 
                             Dim Eff As Double = CDbl(x.Element("Efficiency"))
                             Dim pf As Double = CDbl(x.Element("PowerFactor"))
