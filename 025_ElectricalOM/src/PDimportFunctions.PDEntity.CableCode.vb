@@ -143,8 +143,9 @@ Partial Module PDimportFunctions
                 eom._StandardForCable = "BS"
                 ' CableActualCode is the cache key used for DicCableIDArray below.
                 eom.CableActualCode = eom.cable_code
-                ' Throws KeyNotFoundException when cable_code is not a code in the cables table,
-                ' for example when the type id was unrecognised and cable_code was never set.
+                ' When cable_code is not a code in the cables table, for example when the type id
+                ' was unrecognised and cable_code was never set, the rest of this cable is skipped.
+                If eom.cable_code Is Nothing OrElse Not DicCableIDCode.ContainsKey(eom.cable_code) Then Exit Sub
                 eom.cable = DicCableIDCode(eom.cable_code)
 
                 eom.cable_element_temp_factor = 0.004
@@ -197,7 +198,7 @@ Partial Module PDimportFunctions
                 End If
 
                 eom.s1_index = c.x.Element("SizeId").Value
-                eom.s2_index = c.x.Element("_cpc").Element("SizeId").Value
+                If c.x.Element("_cpc") IsNot Nothing Then eom.s2_index = c.x.Element("_cpc").Element("SizeId").Value
 
                 'find table associated with cable:'
                 Dim table As Hashtable = load_data_tables.getTableOfCable(Electrical2OMeditionFunctions.cables(eom.cable)("table_A"))
@@ -254,8 +255,8 @@ Partial Module PDimportFunctions
                     eom.CPC_Installation = "Separate conductor"
 
                     ' An unarmoured cable with an armour configuration, or an unknown
-                    ' configuration, keeps "Separate conductor" from the line above.
-                    Dim earthingConfig As String = c.x.Element("_cpc").Element("Configuration").Value
+                    ' configuration or a missing _cpc, keeps "Separate conductor" from the line above.
+                    Dim earthingConfig As String = If(c.x.Element("_cpc") Is Nothing, "", c.x.Element("_cpc").Element("Configuration").Value)
                     If earthingConfig = "SeparateConductorOnly" Then 'separate CPC
                         If c.x.Element("_cpc").Element("EarthType").Value = "Integral" Then
                             eom.CPC_Installation = "Integral conductor"
