@@ -107,7 +107,7 @@ Public Class PVCableSizingChecks
                             Iz = (K * Isc_max / corrFactor)
                             TextBoxMinIz.Text = Math.Round(Iz, 2)
                         Else
-                            Iz = Inn / corrFactor
+                            Iz = Inn / corrFactor : TextBoxMinIz.Text = Math.Round(Iz, 2)
                             LabelMinIzExplanation.Text = "minIz = In/Corr.Fact"
                             ToolTip1.SetToolTip(TextBoxMinIz, "minIz =  In / Correction Factors")
                         End If
@@ -124,7 +124,7 @@ Public Class PVCableSizingChecks
                             Iz = (K * Isc_max / corrFactor)
                             TextBoxMinIz.Text = Math.Round(Iz, 2)
                         Else
-                            Iz = Inn / corrFactor
+                            Iz = Inn / corrFactor : TextBoxMinIz.Text = Math.Round(Iz, 2)
                             LabelMinIzExplanation.Text = "minIz = In/Corr.Fact"
                             ToolTip1.SetToolTip(TextBoxMinIz, "minIz =  In / Correction Factors")
                         End If
@@ -323,10 +323,11 @@ Public Class PVCableSizingChecks
                 editorForm.OptimiserEditor1.SetValues(_optSave, False, FCE.PVEditor, CType(FCE.NumericUpDown1.Value, Integer), 0.0)
 
                 editorForm.ShowDialog(Me)
+                editorForm.Dispose()
                 OptSave = True
                 ' Ib has to be set before calcs runs, and Iz is read only after it, so the display
                 ' matches the new optimiser output.
-                FCE.isSave = "*" : FCE.Ib = _optSave.OptIscOut * 1.25 : FCE.calcs() : Isc_max = FCE.Ib : Iz = FCE.Iz
+                FCE.isSave = "*" : FCE.Ib = Math.Round((_optSave.OptIscOut * 1.25) * FCE.PVEditor.kcorr, 2) : FCE.calcs() : Isc_max = FCE.Ib : Iz = FCE.Iz
                 TextBoxMinIz.Text = Math.Round(FCE.Iz, 2)
                 Dim Isc_max1String = Isc_max
                 TextBoxIscMAX.Text = Isc_max
