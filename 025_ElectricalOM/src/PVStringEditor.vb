@@ -261,6 +261,7 @@ Public Class PVStringEditor
                 _uoc_max = temp
                 Calcs()
             End If
+            ucCalc.Dispose()
         Else
             MessageBox.Show("Please define the Uoc_STC first!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
@@ -325,6 +326,7 @@ Public Class PVStringEditor
             End If
             Calcs()
         End If
+        editor.Dispose()
 
     End Sub
 
