@@ -9,7 +9,7 @@ Public Class PanelWaysEditor
     Dim Internal_Change As Boolean = False
 
     Private Sub OK_Button_Click(sender As System.Object, e As System.EventArgs) Handles OK_Button.Click
-        Dim feeder = CType(db.Tag.Internal, PelmeRa.VDFTypes.CustomFeeder)
+        Dim feeder = If(db.Tag Is Nothing, Nothing, CType(db.Tag.Internal, PelmeRa.VDFTypes.CustomFeeder))
         Dim groupOM = CType(db.Tag, PelmeRa.Primitives.GroupOM)
         If groupOM Is Nothing OrElse feeder Is Nothing Then
             MessageBox.Show("The board is not set correctly. Please close and select a board first.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
