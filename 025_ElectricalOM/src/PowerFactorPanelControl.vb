@@ -108,6 +108,7 @@ Public Class PowerFactorPanelControl
         End If
 
         LabelTotalkVAR.Text = _PFPanel.getTotalCapacitance()
+        checkAll()
 
         ' "*" marks the editor as having unsaved changes.
         _fe.isSave = "*"
@@ -164,7 +165,7 @@ Public Class PowerFactorPanelControl
                 pfc.Reactor = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
                 _fe.isSave = "*"
             ElseIf e.ColumnIndex = 5 Then   'kVAr value
-                Dim val As String = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+                Dim val As String = Convert.ToString(DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
                 ' Only a positive number is stored. Otherwise kVAr keeps its old value, the Ib
                 ' cell shows "-" in red, and the editor is still marked changed.
                 If val.Length > 0 AndAlso IsNumeric(val) AndAlso val > 0 Then
@@ -240,6 +241,7 @@ Public Class PowerFactorPanelControl
             DataGridView1.Rows.RemoveAt(idx)
             _PFPanel.Capacitors.RemoveAt(idx)
             LabelTotalkVAR.Text = _PFPanel.getTotalCapacitance()
+            checkAll()
             _fe.isSave = "*"
         End If
 
