@@ -162,6 +162,12 @@ Public Class ProjectInfoControl
         End If
     End Sub
 
+    Private Sub SetLogoImage(img As Image)
+        Dim old As Image = PictureBoxLogo.Image
+        PictureBoxLogo.Image = img
+        If old IsNot Nothing AndAlso old IsNot img Then old.Dispose()
+    End Sub
+
     Public Sub PictureBoxLogo_Click(sender As Object, e As EventArgs) Handles PictureBoxLogo.Click
         Dim openFileDialog1 As New OpenFileDialog()
         If FileExists(_ProjectInfo.LogoDir, 2000) Then openFileDialog1.FileName = _ProjectInfo.LogoDir
@@ -169,11 +175,11 @@ Public Class ProjectInfoControl
         If openFileDialog1.ShowDialog(Me) = DialogResult.OK Then
             Try
                 _ProjectInfo.LogoDir = openFileDialog1.FileName
-                PictureBoxLogo.Image = New Bitmap(openFileDialog1.FileName)
+                SetLogoImage(New Bitmap(openFileDialog1.FileName))
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 _ProjectInfo.LogoDir = ""
-                PictureBoxLogo.Image = My.Resources.garvavik_electricalom
+                SetLogoImage(My.Resources.garvavik_electricalom)
             End Try
             HasChanges = True
         End If
@@ -265,13 +271,14 @@ Public Class ProjectInfoControl
         If activeScns.ShowDialog = DialogResult.OK Then
             TextBoxScenario.Text = activeScns.SelectedDescription
         End If
+        activeScns.Dispose()
     End Sub
 
     Private Sub ButtonResetLogo_Click(sender As Object, e As EventArgs) Handles ButtonResetLogo.Click
         ' The path is set to GlobalData.LogoFile, but the picture shows the built-in resource
         ' image.
         _ProjectInfo.LogoDir = GlobalData.LogoFile
-        PictureBoxLogo.Image = My.Resources.garvavik_electricalom
+        SetLogoImage(My.Resources.garvavik_electricalom)
         HasChanges = True
     End Sub
 
@@ -279,7 +286,7 @@ Public Class ProjectInfoControl
         _ProjectInfo.LogoDir = _main.Options.TextBoxLogo.Text
         ' Makes a new bitmap from the Options image instead of sharing that image object.
         ' Options.PictureBoxLogo.Image must be set, or this line throws.
-        PictureBoxLogo.Image = New Bitmap(_main.Options.PictureBoxLogo.Image)
+        SetLogoImage(New Bitmap(_main.Options.PictureBoxLogo.Image))
         ' These assignments go through the TextChanged handlers, which update _ProjectInfo.
         TextBoxDesigner.Text = _main.Options.TextBoxDesigner.Text
         TextBoxOfficeCompany.Text = _main.Options.TextBoxOfficeCompany.Text
@@ -345,7 +352,13 @@ Public Class ProjectInfoControl
             TextBoxDesigner.Text = stddetails.DATA(stddetails.NODE).item("Designer")
             _ProjectInfo.LogoDir = stddetails.DATA(stddetails.NODE).item("Logo")
             If FileExists(_ProjectInfo.LogoDir, 2000) Then
-                PictureBoxLogo.Image = New Bitmap(_ProjectInfo.LogoDir)
+                Try
+                    SetLogoImage(New Bitmap(_ProjectInfo.LogoDir))
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    _ProjectInfo.LogoDir = ""
+                    SetLogoImage(My.Resources.garvavik_electricalom)
+                End Try
             Else
                 ' Stays True if there is no stored image or if any step throws. In both cases the
                 ' path is cleared and the built-in logo is shown.
@@ -381,12 +394,14 @@ Public Class ProjectInfoControl
                         Dim file_name As String = DataDirectory() & "\_logo_" & txt & ".jpg"
                         ' The same office details always give the same file name, so a reload
                         ' replaces the earlier copy.
+                        ' Releases the current picture, which may still hold this file open.
+                        SetLogoImage(Nothing)
                         If FileExists(file_name, 2000) Then System.IO.File.Delete(file_name)
                         imgb.Save(file_name)
                         _ProjectInfo.LogoDir = file_name
                         ' Loads the picture from the saved file, so the picture and LogoDir point
                         ' to the same file.
-                        PictureBoxLogo.Image = New Bitmap(_ProjectInfo.LogoDir)
+                        SetLogoImage(New Bitmap(_ProjectInfo.LogoDir))
 
                         IsExc = False
                     End If
@@ -396,10 +411,11 @@ Public Class ProjectInfoControl
                 If IsExc Then
                     MessageBox.Show("Logo file not found", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     _ProjectInfo.LogoDir = ""
-                    PictureBoxLogo.Image = My.Resources.garvavik_electricalom
+                    SetLogoImage(My.Resources.garvavik_electricalom)
                 End If
             End If
         End If
+        stddetails.Dispose()
     End Sub
 
 
@@ -475,8 +491,10 @@ Public Class ProjectInfoControl
     End Sub
 
     Private Sub CheckBoxUseLogo2_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxUseLogo2.CheckedChanged
-        _ProjectInfo.UseLogo2 = CheckBoxUseLogo2.Checked
-        HasChanges = True
+        If IsInit Then
+            _ProjectInfo.UseLogo2 = CheckBoxUseLogo2.Checked
+            HasChanges = True
+        End If
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles ButtonRestore2.Click
