@@ -49,9 +49,9 @@ Public Class CPDPropertySchematicItems
             If _element Is Nothing Then
                 ret = EnumYesNo.No
             Else
-                ' The incomer flag is read only when the element is also a tie-in group panel
-                ' node; any other element shows its own PDIDUse even when IsIncomer is True.
-                ret = If(If(IsIncomer AndAlso _element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.TieInGroupPanel, CType(_element, db).PDInIDUse, _element.PDIDUse), EnumYesNo.Yes, EnumYesNo.No)
+                ' The incomer flag is read whenever IsIncomer is True; otherwise the element
+                ' shows its own PDIDUse.
+                ret = If(If(IsIncomer, CType(_element, db).PDInIDUse, _element.PDIDUse), EnumYesNo.Yes, EnumYesNo.No)
             End If
             Return ret
         End Get
