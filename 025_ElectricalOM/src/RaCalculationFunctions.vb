@@ -496,10 +496,10 @@ Module RaCalculationFunctions
                 Dim L = er.RodLength
                 Dim d = er.RodDiameter
                 Dim s = er.RodsSpacing
-                ' RodsNumber is not checked against N = 4(nSide−1) here. CInt uses banker's
-                ' rounding, so 10 rods becomes 3.5 and rounds to nSide 4, which is computed as 12
-                ' rods.
+                ' RodsNumber is checked against N = 4(nSide−1). A count such as 10 rods gives 0.0,
+                ' which tsbAdd_Click refuses, rather than a result for 12 rods.
                 Dim nSide = CInt(er.RodsNumber / 4.0 + 1.0)
+                If 4 * (nSide - 1) <> er.RodsNumber Then Return 0.0
                 Return R_HollowSquare(rho, L, d, s, nSide)
 
             Case Else
