@@ -46,7 +46,8 @@ Public Class RaCalculationNew
         If edit_supply IsNot Nothing AndAlso edit_supply.supply IsNot Nothing Then
             ' The combo handlers above already ran CalculateTotal. The grid was still empty then,
             ' so their SaveValues calls returned without writing.
-            _earthRestistances = edit_supply.supply.EASetup.EarthResistanceList
+            ' A copy, so Cancel leaves the supply's own list untouched; OK writes it back.
+            _earthRestistances = If(edit_supply.supply.EASetup.EarthResistanceList Is Nothing, Nothing, New List(Of EarthResistance)(edit_supply.supply.EASetup.EarthResistanceList))
             txtCommonNotes.Text = edit_supply.supply.EASetup.Notes
             ' Shown only briefly: InitFormatting reformats it, and LoadData replaces it with the
             ' total recomputed from the rows.
@@ -381,8 +382,9 @@ Public Class RaCalculationNew
             End If
 
             newRow.Tag = newEr
-            ' Rows.Add raises RowsAdded, so the grand total is refreshed from the grid before the
-            ' record joins the list below.
+            ' The record joins the list before the row is added and made current, so the
+            ' SaveValues run from RowEnter finds it by reference through Tag.
+            _earthRestistances.Add(newEr)
             dgvDetails.Rows.Add(newRow)
 
             dgvDetails.ClearSelection()
@@ -390,8 +392,6 @@ Public Class RaCalculationNew
             ' Setting CurrentCell raises RowEnter, which runs UpdateControls and reloads the new
             ' record into the editor.
             dgvDetails.CurrentCell = newRow.Cells(0)
-
-            _earthRestistances.Add(newEr)
         End If
 
     End Sub
@@ -460,7 +460,7 @@ Public Class RaCalculationNew
 
         '  sync top-level combo selections for Method/Soil/Rainfall so UI reflects the selected record
         Dim methodIndex = CInt(er.Method)
-        If methodIndex >= 0 Then
+        If methodIndex >= 0 AndAlso methodIndex < cbxMethod.Items.Count Then
             ' A different index raises cbxMethod_SelectedIndexChanged, which puts a control of the
             ' record's method into pnlMethodControls. That must happen before LoadData below so
             ' the record reaches the matching control type.
@@ -820,6 +820,10 @@ Public Class RaCalculationNew
 
             ' Persist setup-level notes and total into the original supply object, if available
             If edit_supply.supply IsNot Nothing Then
+                If edit_supply.supply.EASetup.EarthResistanceList IsNot Nothing AndAlso _earthRestistances IsNot Nothing Then
+                    edit_supply.supply.EASetup.EarthResistanceList.Clear()
+                    edit_supply.supply.EASetup.EarthResistanceList.AddRange(_earthRestistances)
+                End If
                 edit_supply.supply.EASetup.Notes = txtCommonNotes.Text
                 ' Taken from the clamped control, so the stored total matches what the supply form
                 ' shows rather than the raw grand total.
@@ -838,11 +842,12 @@ Public Class RaCalculationNew
 
     Private Sub btnSoliResistivity_Click(sender As Object, e As EventArgs) Handles btnSoliResistivity.Click
         ' Show the Soil Resistivity Person UI
-        Dim soilResistivityUI As New RaSoilResistivity()
-        soilResistivityUI.ShowDialog(Me)
-        If soilResistivityUI.DialogResult = DialogResult.OK Then
-            nudSoilResistivity.Text = soilResistivityUI.Resistivity.ToString()
-        End If
+        Using soilResistivityUI As New RaSoilResistivity()
+            soilResistivityUI.ShowDialog(Me)
+            If soilResistivityUI.DialogResult = DialogResult.OK Then
+                nudSoilResistivity.Text = soilResistivityUI.Resistivity.ToString()
+            End If
+        End Using
     End Sub
 
     Private Sub cbxSoilManually_CheckedChanged(sender As Object, e As EventArgs) Handles cbxSoilManually.CheckedChanged
