@@ -64,6 +64,7 @@ Partial Class RaMeshRodsControl
         'nudLength
         '
         Me.nudLength.DecimalPlaces = 3
+        Me.nudLength.Maximum = Decimal.MaxValue
         Me.nudLength.Increment = New Decimal(New Integer() {5, 0, 0, 65536})
         Me.nudLength.Location = New System.Drawing.Point(195, 65)
         Me.nudLength.Name = "nudLength"
@@ -74,6 +75,7 @@ Partial Class RaMeshRodsControl
         'nudArea
         '
         Me.nudArea.DecimalPlaces = 3
+        Me.nudArea.Maximum = Decimal.MaxValue
         Me.nudArea.Increment = New Decimal(New Integer() {5, 0, 0, 65536})
         Me.nudArea.Location = New System.Drawing.Point(195, 30)
         Me.nudArea.Name = "nudArea"
