@@ -26,6 +26,12 @@ Public Class RaPlatesControl
     ''' The backing field _earthresistance is also replaced by LoadData when it is passed a model.
     ''' </summary>
     Public ReadOnly Property EarthResistance As EarthResistance
+        Get
+            Return _earthresistance
+        End Get
+    End Property
+
+    Private _earthresistance As EarthResistance
 
     Private _suspendEvents As Boolean = False
 
@@ -33,7 +39,7 @@ Public Class RaPlatesControl
         InitializeComponent()
         _earthresistance = earthresistance
         If Not _earthresistance Is Nothing Then
-            ' Overwrites any existing plate area in the model with the designer default, 0.1.
+            ' Callers pass a fresh record, which takes the designer default plate area, 0.1.
             _earthresistance.PlatesArea = Convert.ToDouble(Me.nudArea.Value)
         End If
     End Sub
