@@ -61,6 +61,8 @@ Public Class RaRodsControl
             Dim value_int As Integer
             If Int32.TryParse(nudNumber.Text, value_int) Then _earthresistance.RodsNumber = value_int
             If Double.TryParse(nudSpacing.Text, value_dbl) Then _earthresistance.RodsSpacing = value_dbl
+            If Double.TryParse(nudRodsBackfillResistivity.Text, value_dbl) Then _earthresistance.RodsBackfillResistivity = value_dbl
+            If Double.TryParse(nudRodsConcreteThickness.Text, value_dbl) Then _earthresistance.RodsConcreteThickness = value_dbl
             _earthresistance.RodEncased = cbxEncased.Checked
             If cbxEncased.Checked Then
                 _earthresistance.RodsArrangement = ElectricalOMCommon.EarthResistance.RodClusterArrangement.NA
@@ -82,8 +84,14 @@ Public Class RaRodsControl
         nudDiameter.Text = _earthresistance.RodDiameter
         nudNumber.Text = _earthresistance.RodsNumber
         nudSpacing.Text = _earthresistance.RodsSpacing
+        nudRodsBackfillResistivity.Text = _earthresistance.RodsBackfillResistivity
+        nudRodsConcreteThickness.Text = _earthresistance.RodsConcreteThickness
         cbxEncased.Checked = _earthresistance.RodEncased
-        _arrIndex = _earthresistance.RodsArrangement
+        If _earthresistance.RodEncased Then
+            _arrIndex = _earthresistance.RodsEncasedArrangement
+        Else
+            _arrIndex = _earthresistance.RodsArrangement
+        End If
         InitCbxArrangement()
         InitArrangement()
         ApplyArrangementIndex()
@@ -189,7 +197,7 @@ Public Class RaRodsControl
         Next
     End Sub
 
-    Private Sub txt_TextChanged(sender As Object, e As EventArgs) Handles nudNumber.TextChanged, nudLength.TextChanged, nudSpacing.TextChanged, nudDiameter.TextChanged
+    Private Sub txt_TextChanged(sender As Object, e As EventArgs) Handles nudNumber.TextChanged, nudLength.TextChanged, nudSpacing.TextChanged, nudDiameter.TextChanged, nudRodsBackfillResistivity.TextChanged, nudRodsConcreteThickness.TextChanged
         If _suspendEvents Then
             Return
         End If
@@ -274,7 +282,7 @@ Public Class RaRodsControl
         If _suspendEvents Then
             Return
         End If
-        _earthresistance.RodEncased = cbxEncased.Checked
+        If _earthresistance IsNot Nothing Then _earthresistance.RodEncased = cbxEncased.Checked
         InitCbxArrangement()
         InitArrangement()
         ' Encased and unencased layouts form different lists, so the choice resets to the first
@@ -323,6 +331,7 @@ Public Class RaRodsControl
                 nudNumber.Enabled = False
                 nudNumber.Text = "8"
         End Select
+        OnValuesChanged(EventArgs.Empty)
     End Sub
 
 #End Region
