@@ -154,7 +154,7 @@ Partial Class RaStripsControl
         nudSpacing.Size = New System.Drawing.Size(100, 23)
         nudSpacing.TabIndex = 24
         nudSpacing.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
-        nudSpacing.UseWaitCursor = True
+        nudSpacing.UseWaitCursor = False
         nudSpacing.Value = New System.Decimal(New Integer() {1, 0, 0, 65536})
         ' 
         ' nudWidth
