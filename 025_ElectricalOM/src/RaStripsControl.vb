@@ -27,6 +27,10 @@ Public Class RaStripsControl
 
         _earthresistance = earthresistance
         ' Add any initialization after the InitializeComponent() call.
+        ' Callers pass a fresh record. Choosing the first conductor type commits it and the
+        ' designer defaults into the record, before any ValuesChanged handler is attached.
+        InitCbxType()
+        cbxType.SelectedIndex = 0
     End Sub
 
     Private Sub RaRodsControl_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -52,10 +56,11 @@ Public Class RaStripsControl
     End Sub
 
     Public Sub LoadData(Optional _er As EarthResistance = Nothing)
+        ' This raises SelectedIndexChanged; events are suspended so nothing is committed here.
+        _suspendEvents = True
         InitCbxType()
-        ' This raises SelectedIndexChanged, which commits the first conductor type into the
-        ' current model before _er replaces it.
         cbxType.SelectedIndex = 0
+        _suspendEvents = False
 
         If _er IsNot Nothing Then _earthresistance = _er
 
@@ -87,6 +92,8 @@ Public Class RaStripsControl
 
         _suspendEvents = True
 
+        Dim typeIndex As Integer = CInt(_earthresistance.StripConductorType) - 1
+        If typeIndex >= 0 AndAlso typeIndex < cbxType.Items.Count Then cbxType.SelectedIndex = typeIndex
         nudNumber.Text = _earthresistance.StripsRunsNumber.ToString()
         nudLength.Text = _earthresistance.StripLength.ToString()
         nudDepth.Text = _earthresistance.StripsDepth.ToString()
@@ -109,10 +116,12 @@ Public Class RaStripsControl
     End Sub
 
     Private Sub txt_TextChanged(sender As Object, e As EventArgs) Handles nudNumber.TextChanged, nudLength.TextChanged, nudWidth.TextChanged, nudDepth.TextChanged, nudSpacing.TextChanged
+        If _suspendEvents Then Return
         OnValuesChanged(EventArgs.Empty)
     End Sub
 
     Private Sub cbxType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxType.SelectedIndexChanged
+        If _suspendEvents Then Return
         OnValuesChanged(EventArgs.Empty)
     End Sub
 
@@ -145,6 +154,7 @@ Public Class RaStripsControl
             _suspendListViewCheckEvents = False
             OnValuesChanged(EventArgs.Empty)
         End If
+        If Not e.Item.Checked Then Return
         ' Index 1 is the only layout where the run count is editable and spacing is shown; the
         ' others fix the count at 1 to 4. Setting the text raises TextChanged, which commits the
         ' count.
@@ -244,7 +254,7 @@ Public Class RaStripsControl
 
             Case 1
                 nudNumber.Enabled = True
-                nudNumber.Text = "1"
+                If Not _suspendEvents Then nudNumber.Text = "1"
                 nudSpacing.Visible = True
                 lblSpacing.Visible = True
 
