@@ -495,7 +495,13 @@ Friend Class ReportCustomPagesForm
                 If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
                 ' The bytes are written before the page changes kind, so a failed write leaves the
                 ' page kept in the project.
-                IO.File.WriteAllBytes(dlg.FileName, p.Pdf)
+                Try
+                    IO.File.WriteAllBytes(dlg.FileName, p.Pdf)
+                Catch ex As Exception
+                    MessageBox.Show(Me, T("The file was not saved: ", "Το αρχείο δεν αποθηκεύτηκε: ") & ex.Message,
+                                    "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Return
+                End Try
                 p.Kind = ReportCustomPage.PageKind.LinkedPdf
                 ' The kept bytes are dropped so the project no longer carries them once the page
                 ' is linked.
