@@ -268,14 +268,14 @@ Partial Module ReportDataSetFunctions
         End If
         ' if 6 pulse - 12 pulse
         If db.RectifiersInParallel > 1 OrElse (db.type = TypeEnum.ThreePhase AndAlso db.Is1PhActingAs3ph) Then
-            ' This overwrites all three phases with the full currents, which are not divided by
-            ' the parallel source count even when incomers are shown.
+            ' This overwrites all three phases with the currents, divided by the parallel source
+            ' count when incomers are shown.
             db_row.factors_l1 = CStr(myRound(db.PF_L1, 5)) & vbCrLf & CStr(myRound(db.DF_L1, 2)) & vbCrLf & CStr(myRound(db.Harmonics_L1_calc_per, 2))
             db_row.factors_l2 = CStr(myRound(db.PF_L2, 5)) & vbCrLf & CStr(myRound(db.DF_L2, 2)) & vbCrLf & CStr(myRound(db.Harmonics_L2_calc_per, 2))
             db_row.factors_l3 = CStr(myRound(db.PF_L3, 5)) & vbCrLf & CStr(myRound(db.DF_L3, 2)) & vbCrLf & CStr(myRound(db.Harmonics_L3_calc_per, 2))
-            db_row.load_l1 = CStr(myRound(db.IB_L1_connected_all_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L1_df_all_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L1_all_sources, 2))
-            db_row.load_l2 = CStr(myRound(db.IB_L2_connected_all_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L2_df_all_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L2_all_sources, 2))
-            db_row.load_l3 = CStr(myRound(db.IB_L3_connected_all_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L3_df_all_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L3_all_sources, 2))
+            db_row.load_l1 = CStr(myRound(db.IB_L1_connected_all_sources / number_of_parallel_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L1_df_all_sources / number_of_parallel_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L1_all_sources / number_of_parallel_sources, 2))
+            db_row.load_l2 = CStr(myRound(db.IB_L2_connected_all_sources / number_of_parallel_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L2_df_all_sources / number_of_parallel_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L2_all_sources / number_of_parallel_sources, 2))
+            db_row.load_l3 = CStr(myRound(db.IB_L3_connected_all_sources / number_of_parallel_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L3_df_all_sources / number_of_parallel_sources, 2)) & vbCrLf & CStr(myRound(db.IB_L3_all_sources / number_of_parallel_sources, 2))
         End If
         ' When an allocation exists, it replaces every factor and load cell set above. All six
         ' keys must be present, or the dictionary lookup throws.
