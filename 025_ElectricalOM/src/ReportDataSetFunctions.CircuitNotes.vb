@@ -137,7 +137,7 @@ Partial Module ReportDataSetFunctions
 
         dbrow.description = db.Description
         If multi_Phase Then
-            dbrow.description &= vbCrLf & "Uo: " & voltsEarth & "V"
+            dbrow.description &= vbCrLf & "Uo: " & volts_earth & "V"
 
         End If
 
