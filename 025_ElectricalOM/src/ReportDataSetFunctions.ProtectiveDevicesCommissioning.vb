@@ -37,8 +37,8 @@ Partial Module ReportDataSetFunctions
         Dim ds As New ProtectiveDeviceCommissioningDataSet
         ' Constraint checks on the typed dataset are off while rows are added.
         ds.EnforceConstraints = False
-        ' Declared once for the whole report, so the CT rating and ratio carry over from one
-        ' device to the next until a digital relay's first setting or a CT setting replaces them.
+        ' Declared once for the whole report and cleared for each device's settings, until a
+        ' digital relay's first setting or a CT setting sets them.
         Dim relayCTRating As Double = 0
         Dim relayCTRatio As Double = 0
 
@@ -97,7 +97,7 @@ Partial Module ReportDataSetFunctions
             ClientLabel = "Client: "
         End If
         rowLabel.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & ClientLabel & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
-        rowLabel.Report_label = ReportDescription(EnumReportType.Warnings) & ": " & db.Description
+        rowLabel.Report_label = ReportDescription(EnumReportType.ProtecticeDevicesCommissioning) & ": " & db.Description
         ds.Labels.Rows.Add(rowLabel)
 
         Dim tnodeList As New List(Of Tree.TreeNode)
@@ -280,6 +280,8 @@ Partial Module ReportDataSetFunctions
                                     If dSettings IsNot Nothing Then
                                         Dim setText As String = ""
                                         Dim relayCt As DeviceSettingRelay = Nothing
+                                        relayCTRating = 0
+                                        relayCTRatio = 0
                                         ' This flag limits the earth-fault CT header to one line
                                         ' per device.
                                         Dim alreadySetEFCT As Boolean = False
