@@ -72,7 +72,7 @@ Partial Module ReportDataSetFunctions
           & client1 _
           & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
 
-        row.Report_label = reportview.ReportDescription(reportview.EnumReportType.Warnings) & ": " & db_info.DB.Description
+        row.Report_label = reportview.ReportDescription(reportview.EnumReportType.ProtecticeDevicesCommissioning) & ": " & db_info.DB.Description
 
 
         reportDS.Labels.Rows.Add(row)
