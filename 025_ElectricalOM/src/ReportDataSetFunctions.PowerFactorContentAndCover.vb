@@ -444,8 +444,8 @@ Partial Module ReportDataSetFunctions
         If IO.File.Exists(cattrDef) Then
             Dim attrDoc = XDocument.Load(cattrDef)
             For Each attr In attrDoc.Root.Elements
-                If attr.Attribute("Guid").Value IsNot Nothing AndAlso attr.Attribute("Name").Value IsNot Nothing Then
-                    If CBool(attr.Attribute("Cover")?.Value) AndAlso
+                If attr.Attribute("Guid")?.Value IsNot Nothing AndAlso attr.Attribute("Name")?.Value IsNot Nothing Then
+                    If attr.Attribute("Cover")?.Value IsNot Nothing AndAlso CBool(attr.Attribute("Cover").Value) AndAlso
                         Not main.ProjectData.GlobalCustomAttributes.ContainsKey(attr.Attribute("Guid").Value) Then
                         Dim val As Boolean
                         Boolean.TryParse(attr.Attribute("Cover")?.Value, val)
