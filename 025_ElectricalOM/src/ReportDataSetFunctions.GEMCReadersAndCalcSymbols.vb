@@ -51,7 +51,7 @@ Partial Module ReportDataSetFunctions
             ' The project label is two lines: the title, then the client prefix and the client
             ' detail.
             .Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title + vbCrLf + place + ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
-            .Report_label = reportview.ReportDescription(reportview.EnumReportType.CablesSchedule)
+            .Report_label = reportview.ReportDescription(reportview.EnumReportType.GEMCReaders)
         End With
         ds.Labels.Rows.Add(LabelsRow)
         Return ds
