@@ -17,9 +17,6 @@ Partial Module ReportDataSetFunctions
             Exit Sub
         End If
 
-        ' An element with no nominal device rating gets no row, so the later Inn = 0 checks in
-        ' this method find it nonzero.
-        If element.Inn = 0 Then Exit Sub
         Dim calc_aashto As Boolean = GlobalData.CoreRegulation = ElectricalOMCommon.GlobalData.EnumCoreRegulation.AASHTO
         Dim calc_nec As Boolean = element._StandardForCable = "NEC US"
         If Not allowOnlyElement Then
@@ -1245,9 +1242,9 @@ verify5:
                 row.kind_description = element.TypeElement.Description
                 If element.TypeElement.IsPFC Then
                     If lang = "_en" Then
-                        row.kind_description = ". Cosφ correction setting " & element.pf
+                        row.kind_description &= ". Cosφ correction setting " & element.pf
                     Else
-                        row.kind_description = ". Cosφ ρύθμιση διόρθωσης " & element.pf
+                        row.kind_description &= ". Cosφ ρύθμιση διόρθωσης " & element.pf
                     End If
                 ElseIf Not element.TypeElement.IsSpare Then
                     If element.num > 1 Then row.kind_description &= " x" & element.num
