@@ -258,9 +258,9 @@ Partial Module ReportDataSetFunctions
             currentDB.tVsmaxt = "N/A"
         End If
 
-        If db.ParentForSchedules.Name.StartsWith("Supply") Then
+        If Not db.ParentForSchedules Is Nothing AndAlso db.ParentForSchedules.Name.StartsWith("Supply") Then
             currentDB.supply_from = db.ParentForSchedules.Text
-        ElseIf db.ParentForSchedules.TreeNodeType = element.EnumTreeNodeType.db Then
+        ElseIf Not db.ParentForSchedules Is Nothing AndAlso db.ParentForSchedules.TreeNodeType = element.EnumTreeNodeType.db Then
             currentDB.supply_from = DirectCast(db.ParentForSchedules, db).Description
         End If
 
@@ -535,7 +535,7 @@ label1:
 
                     ' Status order matters: "OFF" for an inactive non-spare load, then "N/A" for
                     ' an excluded board, then "Exc", which wins last.
-                    If e.TreeNodeType = element.EnumTreeNodeType.NonDBisload AndAlso e.TypeElement.IsSpare = False AndAlso e.IsActive = False Then
+                    If e.TreeNodeType = element.EnumTreeNodeType.NonDBisload AndAlso (e.TypeElement Is Nothing OrElse e.TypeElement.IsSpare = False) AndAlso e.IsActive = False Then
                         ee.status = "OFF"
                     End If
 
