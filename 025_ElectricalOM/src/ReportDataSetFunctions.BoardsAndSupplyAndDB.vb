@@ -464,7 +464,7 @@ Partial Module ReportDataSetFunctions
         End If
 
         visualRowObject.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & Chr(13) & Chr(10) & client & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
-        visualRowObject.Report_label = reportview.ReportDescription(reportview.EnumReportType.BoardsSchedule)
+        visualRowObject.Report_label = reportview.ReportDescription(reportview.EnumReportType.ListOfSourcesAndDistributionEquipment)
 
         DATA.Labels.Rows.Add(visualRowObject)
         Dim runningColor As Color = Color.Transparent
