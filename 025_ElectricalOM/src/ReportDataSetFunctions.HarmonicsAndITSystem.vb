@@ -113,7 +113,7 @@ Partial Module ReportDataSetFunctions
             labelClient = "Client: "
         End If
         tblLabels.Project_label = ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.Title & vbNewLine & labelClient & ElectricalOMCommon.Functions._ProjectData(main).ProjectInfo.GetClientDetail(True)
-        tblLabels.Report_label = reportview.ReportDescription(reportview.EnumReportType.BoardsSchedule)
+        tblLabels.Report_label = reportview.ReportDescription(reportview.EnumReportType.HarmonicAssessment)
         tblLabels.L1TXT = main.UserL1Txt
         tblLabels.L2TXT = main.UserL2Txt
         tblLabels.L3TXT = main.UserL3Txt
@@ -294,8 +294,8 @@ Partial Module ReportDataSetFunctions
 
     ''' <summary>
     ''' Collects AC transformers with an isolated secondary, and isolated unearthed boards fed from
-    ''' an IT supply. DC ones are passed over. A main board's children are never searched. Otherwise
-    ''' only Circuit children are followed, so nested matches are listed as well.
+    ''' an IT supply. DC ones are passed over. Main boards' children are searched too. Only Circuit
+    ''' children are followed, so nested matches are listed as well.
     ''' </summary>
     Public Sub getAllTxITsystem(db As db, ByRef list As List(Of ElectricalOMCommon.db))
         If (db.IsTransformer AndAlso db.TransformerIsolated) OrElse (db._IsolatedNoEarth AndAlso db.ActiveSupply IsNot Nothing AndAlso db.ActiveSupply._ITSystem) Then
@@ -306,14 +306,12 @@ Partial Module ReportDataSetFunctions
             End If
         End If
 
-        ' The search stops at a main board, which therefore appears only if it matches itself.
-        If db.IsMainDb = False Then
-            For Each child As element In db.Nodes
-                If child.TreeNodeType = element.EnumTreeNodeType.Circuit Then
-                    getAllTxITsystem(CType(child, db), list)
-                End If
-            Next
-        End If
+        ' The search continues below a main board, so transformers under it are collected too.
+        For Each child As element In db.Nodes
+            If child.TreeNodeType = element.EnumTreeNodeType.Circuit Then
+                getAllTxITsystem(CType(child, db), list)
+            End If
+        Next
     End Sub
     ''' <summary>
     ''' Fills Board rows for one IT transformer and updates the ByRef totals that the caller writes
