@@ -157,9 +157,9 @@ Partial Module ReportDataSetFunctions
             newDBRow.color_l3 = "DC"
         End If
 
-        If CType(db.ParentForSchedules, Tree.TreeNode).Name.StartsWith("Supply") Then
+        If Not db.ParentForSchedules Is Nothing AndAlso CType(db.ParentForSchedules, Tree.TreeNode).Name.StartsWith("Supply") Then
             newDBRow.supply_from = CType(db.ParentForSchedules, Tree.TreeNode).Text
-        ElseIf db.ParentForSchedules.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Element Then
+        ElseIf Not db.ParentForSchedules Is Nothing AndAlso db.ParentForSchedules.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Element Then
             newDBRow.supply_from = CType(db.ParentForSchedules, db).Description
         End If
         ' A split-phase supply description takes precedence over the parent-based supply_from set
@@ -279,9 +279,13 @@ Partial Module ReportDataSetFunctions
                 ' itself whole. A limit of 4 puts a red tick at x ≈ 87.3. A limit of 2.5 gets no
                 ' red tick, and every step stays blue.
                 If i <> scaleMax Then
-                    myGraphics1.DrawLine(New Pen(Color.Blue, 1), CSng(barWidth / scale * i), 7, CSng(barWidth / scale * i), 24)
+                    Using tickPen As New Pen(Color.Blue, 1)
+                        myGraphics1.DrawLine(tickPen, CSng(barWidth / scale * i), 7, CSng(barWidth / scale * i), 24)
+                    End Using
                 ElseIf i = scaleMax Then
-                    myGraphics1.DrawLine(New Pen(Color.Red, 2), CSng(barWidth / scale * i), 7, CSng(barWidth / scale * i), 24)
+                    Using tickPen As New Pen(Color.Red, 2)
+                        myGraphics1.DrawLine(tickPen, CSng(barWidth / scale * i), 7, CSng(barWidth / scale * i), 24)
+                    End Using
                 End If
             End If
         Next
@@ -304,6 +308,7 @@ Partial Module ReportDataSetFunctions
         ' the row.
         Call myBitmap1.Save(ms1, System.Drawing.Imaging.ImageFormat.Jpeg)
         Dim bytes1() As Byte = ms1.GetBuffer()
+        myGraphics1.Dispose()
         myBitmap1.Dispose()
         ms1.Dispose()
         newDBRow.bar = bytes1
@@ -315,9 +320,13 @@ Partial Module ReportDataSetFunctions
             If i = 0 Then
             Else
                 If i <> scaleMax Then
-                    myGraphics2.DrawLine(New Pen(Color.Blue, 1), CSng(barWidth / scale * i), 7, CSng(barWidth / scale * i), 24)
+                    Using tickPen As New Pen(Color.Blue, 1)
+                        myGraphics2.DrawLine(tickPen, CSng(barWidth / scale * i), 7, CSng(barWidth / scale * i), 24)
+                    End Using
                 ElseIf i = scaleMax Then
-                    myGraphics2.DrawLine(New Pen(Color.Red, 2), CSng(barWidth / scale * i), 7, CSng(barWidth / scale * i), 24)
+                    Using tickPen As New Pen(Color.Red, 2)
+                        myGraphics2.DrawLine(tickPen, CSng(barWidth / scale * i), 7, CSng(barWidth / scale * i), 24)
+                    End Using
                 End If
             End If
         Next
@@ -333,6 +342,7 @@ Partial Module ReportDataSetFunctions
         Dim ms As New System.IO.MemoryStream()
         Call myBitmap_2.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
         Dim bytes() As Byte = ms.GetBuffer()
+        myGraphics2.Dispose()
         myBitmap_2.Dispose()
         ms.Dispose()
         newDBRow.bar_l2 = bytes
@@ -345,9 +355,13 @@ Partial Module ReportDataSetFunctions
             If i = 0 Then
             Else
                 If i <> scaleMax Then
-                    myGraphics_3.DrawLine(New Pen(Color.Blue, 1), CSng(barWidth_3 / scale * i), 7, CSng(barWidth_3 / scale * i), 24)
+                    Using tickPen As New Pen(Color.Blue, 1)
+                        myGraphics_3.DrawLine(tickPen, CSng(barWidth_3 / scale * i), 7, CSng(barWidth_3 / scale * i), 24)
+                    End Using
                 ElseIf i = scaleMax Then
-                    myGraphics_3.DrawLine(New Pen(Color.Red, 2), CSng(barWidth_3 / scale * i), 7, CSng(barWidth_3 / scale * i), 24)
+                    Using tickPen As New Pen(Color.Red, 2)
+                        myGraphics_3.DrawLine(tickPen, CSng(barWidth_3 / scale * i), 7, CSng(barWidth_3 / scale * i), 24)
+                    End Using
                 End If
             End If
         Next
@@ -363,6 +377,7 @@ Partial Module ReportDataSetFunctions
         Dim ms_3 As New System.IO.MemoryStream()
         Call myBitmap_3.Save(ms_3, System.Drawing.Imaging.ImageFormat.Jpeg)
         Dim bytes_3() As Byte = ms_3.GetBuffer()
+        myGraphics_3.Dispose()
         myBitmap_3.Dispose()
         ms_3.Dispose()
         newDBRow.bar_l3 = bytes_3
@@ -668,9 +683,13 @@ Partial Module ReportDataSetFunctions
                     If i = 0 Then
                     Else
                         If i <> scaleMax_3_3 Then
-                            myGraphics_3_3.DrawLine(New Pen(Color.Blue, 1), CSng(barWidth_3_3 / scale * i), 7, CSng(barWidth_3_3 / scale * i), 24)
+                            Using tickPen As New Pen(Color.Blue, 1)
+                                myGraphics_3_3.DrawLine(tickPen, CSng(barWidth_3_3 / scale * i), 7, CSng(barWidth_3_3 / scale * i), 24)
+                            End Using
                         ElseIf i = scaleMax_3_3 Then
-                            myGraphics_3_3.DrawLine(New Pen(Color.Red, 2), CSng(barWidth_3_3 / scale * i), 7, CSng(barWidth_3_3 / scale * i), 24)
+                            Using tickPen As New Pen(Color.Red, 2)
+                                myGraphics_3_3.DrawLine(tickPen, CSng(barWidth_3_3 / scale * i), 7, CSng(barWidth_3_3 / scale * i), 24)
+                            End Using
                         End If
                     End If
                 Next
@@ -691,6 +710,7 @@ Partial Module ReportDataSetFunctions
                 Dim ms_3_3 As New System.IO.MemoryStream()
                 Call myBitmap_3_3.Save(ms_3_3, System.Drawing.Imaging.ImageFormat.Jpeg)
                 Dim bytes_3_3() As Byte = ms_3_3.GetBuffer()
+                myGraphics_3_3.Dispose()
                 myBitmap_3_3.Dispose()
                 ms_3_3.Dispose()
                 row_3page.bar = bytes_3_3
@@ -705,18 +725,23 @@ Partial Module ReportDataSetFunctions
         myGraphics.Clear(Color.White)
         For i = 0 To scale
             If i > 0 And i < scale Then
-                myGraphics.DrawLine(New Pen(Color.Black, 2), CSng(barWidth / scale * i), 18, CSng(barWidth / scale * i), 30)
-                If i = 10 Then
-                    myGraphics.DrawString(i & "+", New Font("Arial", 10, FontStyle.Regular), Brushes.Black, CInt(barWidth / scale * i) - 7, 0)
-                Else
-                    myGraphics.DrawString(i & "%", New Font("Arial", 10, FontStyle.Regular), Brushes.Black, CInt(barWidth / scale * i) - 7, 0)
-                End If
+                Using tickPen As New Pen(Color.Black, 2)
+                    myGraphics.DrawLine(tickPen, CSng(barWidth / scale * i), 18, CSng(barWidth / scale * i), 30)
+                End Using
+                Using labelFont As New Font("Arial", 10, FontStyle.Regular)
+                    If i = 10 Then
+                        myGraphics.DrawString(i & "+", labelFont, Brushes.Black, CInt(barWidth / scale * i) - 7, 0)
+                    Else
+                        myGraphics.DrawString(i & "%", labelFont, Brushes.Black, CInt(barWidth / scale * i) - 7, 0)
+                    End If
+                End Using
             End If
         Next
         Dim ms0 As New System.IO.MemoryStream()
         ' The legend is saved as PNG, while the value bars are saved as JPEG.
         Call myBitmap.Save(ms0, System.Drawing.Imaging.ImageFormat.Png)
         Dim bytes0() As Byte = ms0.GetBuffer()
+        myGraphics.Dispose()
         myBitmap.Dispose()
         ms0.Dispose()
         row.bar_label = bytes0
