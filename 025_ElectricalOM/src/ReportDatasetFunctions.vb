@@ -147,6 +147,7 @@ Partial Module ReportDataSetFunctions
         'Load General db for installation (if exists)
         Dim allcircuits As New List(Of ElectricalOMCommon.db)
         Dim firstinserted As Boolean = False
+        Dim generalDB As ElectricalOMCommon.db = Nothing
 
         For Each cir As ElectricalOMCommon.db In main.MultiThreadDbs
             ' MultiThreadDbs may list a board more than once; this check makes each board
@@ -160,7 +161,8 @@ Partial Module ReportDataSetFunctions
                     ' value is the same elementsDictionaryGeneral instance that the loop keeps
                     ' filling for later boards, so it ends up holding elements from every board.
                     ' No entry is added unless some db has a DB-type parent.
-                    DistributionBoardsLOADS.Add(New ElectricalOMCommon.db, elementsDictionaryGeneral)
+                    generalDB = New ElectricalOMCommon.db
+                    DistributionBoardsLOADS.Add(generalDB, elementsDictionaryGeneral)
                 End If
 
                 If ElectricalOMCommon.db.contitionForDBPage(cir, True) Then
@@ -234,9 +236,8 @@ Partial Module ReportDataSetFunctions
             idd += 1
             Dim dbrow As LoadTypesDataSet.LoadTypeDBRow = CType(ldbDS.LoadTypeDB.NewRow, LoadTypesDataSet.LoadTypeDBRow)
             dbrow.ID = idd
-            ' Only the first enumerated key is labelled "General". This matches the
-            ' whole-installation entry only when that entry was inserted before any real board.
-            If idd = 1 Then
+            ' Only the whole-installation entry is labelled "General".
+            If dbb Is generalDB Then
                 dbrow.DB = "General"
             Else
                 dbrow.DB = dbb.Description
