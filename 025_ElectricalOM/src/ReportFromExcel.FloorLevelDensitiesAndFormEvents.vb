@@ -174,6 +174,7 @@ Partial Public Class ReportFromExcel
             ' The cover is built in a separate control, and its sheet is copied into this document
             ' afterwards.
             Dim coverControl As New SpreadsheetControl()
+            Try
             coverControl.LoadDocument(coverFile)
             Dim coverRange As CellRange = coverControl.ActiveWorksheet.GetUsedRange()
             For rowIndex As Integer = 0 To coverRange.RowCount - 1
@@ -261,7 +262,9 @@ Partial Public Class ReportFromExcel
             ' This name is what TemplateWorksheet recognises as the cover.
             SpreadsheetControl1.Document.Worksheets.Insert(0, "Front cover")
             SpreadsheetControl1.Document.Worksheets(0).CopyFrom(coverControl.ActiveWorksheet)
-            coverControl.Dispose()
+            Finally
+                coverControl.Dispose()
+            End Try
         End If
 
         ' Makes the first sheet active, which is the cover when one was added.
