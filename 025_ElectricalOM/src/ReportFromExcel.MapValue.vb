@@ -736,7 +736,7 @@ Partial Public Class ReportFromExcel
                         If element.ring = 4 Then perUnit = "2x" & perUnit
                     End If
 
-                    Return element.s2
+                    Return perUnit & element.s2
                 End If
             ElseIf cell_code = "&f_Reference" Then
                 Return CType(element, ElectricalOMCommon.db).Description
@@ -1122,7 +1122,7 @@ Partial Public Class ReportFromExcel
                     Return Math.Round((myRound(dbElement.load_br, 2) + myRound(dbElement.load_bl, 2) + myRound(dbElement.load_gr, 2)) / db.ParallelSourcesCount, 2)
                 ElseIf element.kind <> "999" Then
                     If element.type = 3 Then
-                        Return Math.Round(element.df * element.Ib * Math.Sqrt(3) * element.VoltsThreePhase * element.pf / 1000.0#, 4)
+                        Return Math.Round(element.Ib * Math.Sqrt(3) * element.VoltsThreePhase / 1000.0#, 4)
                     Else
                         Return Math.Round(element.Ib * element.type * element.VoltsPhase / 1000.0#, 4)
                     End If
@@ -1414,10 +1414,11 @@ Partial Public Class ReportFromExcel
                         Return ""
                     End If
                 ElseIf cell_code = "&f_supply_from" Then
-                    ' When the board sits under another board this returns db.Description.
+                    ' When the board sits under another board this returns the parent board's
+                    ' Description.
                     ' Otherwise it returns element.Text.
                     If TypeOf db.Parent Is ElectricalOMCommon.db Then
-                        Return db.Description
+                        Return CType(db.Parent, ElectricalOMCommon.db).Description
                     Else
                         Return element.Text
                     End If
