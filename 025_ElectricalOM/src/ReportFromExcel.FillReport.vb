@@ -450,6 +450,15 @@ Partial Public Class ReportFromExcel
 
                         Dim greenRowsToFill As Boolean = True
 
+                        ' In single-sheet mode a copy of the previous row is inserted before every
+                        ' element except the first, so each board continues below the last one.
+                        If db_single AndAlso Global_RowsCount > 1 AndAlso tc > 0 Then
+                            WS_ToActOn.Rows.Insert(tc + 1, 1, RowFormatMode.FormatAsNext)
+                            WS_ToActOn.Rows(tc + 1).CopyFrom(WS_ToActOn.Rows(tc))
+                            rows += 1
+                            indexrw += 1
+                        End If
+
                         For Each d As Object() In mllistd
                             If db_single Then
                                 ' In single-sheet mode the stripe flips once per element, before
@@ -515,11 +524,11 @@ Partial Public Class ReportFromExcel
 
                         Next
 
-                        ' After every element except the last, a copy of the row just written is
-                        ' inserted beneath it, so the next element writes into a fresh row and
-                        ' rows grows by one. Nothing is inserted when the template row is sheet
-                        ' row 1 (tc = 0).
-                        If tc > 0 AndAlso itc < list_el_tofill.Count Then
+                        ' On per-board sheets, after every element except the last, a copy of the
+                        ' row just written is inserted beneath it, so the next element writes into
+                        ' a fresh row and rows grows by one. Nothing is inserted when the template
+                        ' row is sheet row 1 (tc = 0).
+                        If Not db_single AndAlso tc > 0 AndAlso itc < list_el_tofill.Count Then
                             WS_ToActOn.Rows.Insert(tc + 1, 1, RowFormatMode.FormatAsNext)
                             WS_ToActOn.Rows(tc + 1).CopyFrom(WS_ToActOn.Rows(tc))
                             rows += 1
