@@ -151,11 +151,13 @@ Partial Public Class ReportFromExcel
             ' Updates are suspended while the template loads and FillReport writes into it, so the
             ' control redraws once at EndUpdate.
             SpreadsheetControl1.BeginUpdate()
-            SpreadsheetControl1.LoadDocument(FativationKey)
+            Try
+                SpreadsheetControl1.LoadDocument(FativationKey)
 
-            FillReport(_main, Me, SpreadsheetControl1, DBs, ExcelTemplateType, False)
-
-            SpreadsheetControl1.EndUpdate()
+                FillReport(_main, Me, SpreadsheetControl1, DBs, ExcelTemplateType, False)
+            Finally
+                SpreadsheetControl1.EndUpdate()
+            End Try
         End If
     End Sub
 
