@@ -111,6 +111,7 @@ Partial Public Class reportview
             End If
         Catch ex As Exception
             reportOK = False
+            If _MainForm.SplashScreenManager1.IsSplashFormVisible Then _MainForm.SplashScreenManager1.CloseWaitForm()
             MessageBox.Show("Error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Runs after both success and a caught failure. The early Exit Subs above return before
