@@ -164,8 +164,9 @@ Public Class ResizeSymbol
 
     Private Sub PictureBox2_Click(sender As Object, e As EventArgs) Handles PictureBox2.Click
         ' The dialog is owned by this tool window and kept on top.
-        Dim _form As New StraightLayoutExplain With {.TopMost = True}
-        _form.ShowDialog(Me)
+        Using _form As New StraightLayoutExplain With {.TopMost = True}
+            _form.ShowDialog(Me)
+        End Using
     End Sub
 
 End Class
