@@ -33,7 +33,7 @@ Partial Public Module Revit
         ' AndAlso binds tighter than OrElse. A Nothing key always falls back to PlanPrefix. An
         ' empty key falls back only when el is the first child node of the active supply. Any
         ' other empty key is written as is. FI_Id is written as "" when unset.
-        Dim xel1 As New XElement("EOM", New XAttribute("id", If(el.Rvt_Key Is Nothing OrElse el.Rvt_Key.Length = 0 AndAlso el Is CType(_main.ActiveSupply, ElectricalOMCommon.Tree.TreeNode).Nodes(0), el.PlanPrefix, el.Rvt_Key)), New XAttribute("FI_Id", If(el.Rvt_FI_Id Is Nothing, "", el.Rvt_FI_Id)))
+        Dim xel1 As New XElement("EOM", New XAttribute("id", If(el.Rvt_Key Is Nothing OrElse el.Rvt_Key.Length = 0 AndAlso _main.ActiveSupply IsNot Nothing AndAlso el Is CType(_main.ActiveSupply, ElectricalOMCommon.Tree.TreeNode).Nodes(0), el.PlanPrefix, el.Rvt_Key)), New XAttribute("FI_Id", If(el.Rvt_FI_Id Is Nothing, "", el.Rvt_FI_Id)))
         Dim freq_multiplier As Double = 1
         ' With no active supply, the impedance params below are computed with a multiplier of 1.
         If _main.ActiveSupply IsNot Nothing Then freq_multiplier = _main.ActiveSupply.FreqXMultiplier
