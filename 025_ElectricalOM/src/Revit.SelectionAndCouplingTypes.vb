@@ -464,6 +464,8 @@ Partial Public Module Revit
                     Dim parts() As String = ID.Split({","}, StringSplitOptions.None)
                     If IsNumeric(parts(0)) Then
                         WayNumber = CInt(parts(0))
+                    Else
+                        WayNumber = fail_waynum
                     End If
                 Catch ex As Exception
                     WayNumber = fail_waynum
