@@ -169,11 +169,11 @@ Partial Module Revit
             End If
             Dim isSpare As Boolean = False
             Dim isSpace As Boolean = False
-            ' A missing attribute throws here, and the flags keep their False default. If isSpare
+            ' A missing attribute leaves its flag at the False default. If isSpare
             ' is read before isSpace fails, its value is kept.
             Try
-                isSpare = xe.Attribute("isSpare").Value
-                isSpace = xe.Attribute("isSpace").Value
+                If Not xe.Attribute("isSpare") Is Nothing Then isSpare = xe.Attribute("isSpare").Value
+                If Not xe.Attribute("isSpace") Is Nothing Then isSpace = xe.Attribute("isSpace").Value
             Catch ex As Exception
 
             End Try
@@ -233,12 +233,12 @@ Partial Module Revit
                         ' The prefix is only taken from the id when it differs from the
                         ' description just set.
                         If Not rvt_main.ProjectData.Revit_ExcludePrefix AndAlso Not xe.Attribute("id") Is Nothing AndAlso Not bfe._Description = xe.Attribute("id").Value Then bfe._PlanPrefix = xe.Attribute("id").Value
-                        If (Not bfe.rvt_opt Is Nothing AndAlso Not bfe.rvt_opt.ExcNoPoints) OrElse (bfe.rvt_opt Is Nothing AndAlso Not rvt_main.ProjectData.Revit_ExcludePoints AndAlso Not xe.Attribute("num") Is Nothing) Then
+                        If ((Not bfe.rvt_opt Is Nothing AndAlso Not bfe.rvt_opt.ExcNoPoints) OrElse (bfe.rvt_opt Is Nothing AndAlso Not rvt_main.ProjectData.Revit_ExcludePoints)) AndAlso Not xe.Attribute("num") Is Nothing Then
                             bfe._num = CInt(xe.Attribute("num").Value)
                             ' A point count of 0 is stored as 1.
                             If bfe.num = 0 Then bfe._num = 1
                         End If
-                        If (Not bfe.rvt_opt Is Nothing AndAlso Not bfe.rvt_opt.ExcLoad) OrElse (bfe.rvt_opt Is Nothing AndAlso Not rvt_main.ProjectData.Revit_ExcludePf AndAlso Not xe.Attribute("pf") Is Nothing) Then
+                        If ((Not bfe.rvt_opt Is Nothing AndAlso Not bfe.rvt_opt.ExcLoad) OrElse (bfe.rvt_opt Is Nothing AndAlso Not rvt_main.ProjectData.Revit_ExcludePf)) AndAlso Not xe.Attribute("pf") Is Nothing Then
                             bfe._pf = CDbl(xe.Attribute("pf").Value)
                             ' A numeric prof_pf overrides pf.
                             If Not xe.Attribute("prof_pf") Is Nothing AndAlso IsNumeric(xe.Attribute("prof_pf").Value) Then bfe._pf = CDbl(xe.Attribute("prof_pf").Value)
