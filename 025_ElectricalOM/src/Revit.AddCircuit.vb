@@ -367,6 +367,19 @@ Partial Public Module Revit
         ' Attaching happens only when the circuit is not already under this board. Tree pasting
         ' notifications bracket the move.
         If new_element.Parent IsNot db Then
+            ' A three-phase circuit on a DC board is reported and not attached to the board.
+            If db IsNot Nothing AndAlso db.TreeNodeType = element.EnumTreeNodeType.Element Then
+                If DirectCast(db, element).DC OrElse db._TransformerDC Then
+                    If new_element.type = 3 Then
+                        If _MainForm.SplashScreenManager1.IsSplashFormVisible Then
+                            _MainForm.SplashScreenManager1.CloseWaitForm()
+                        End If
+                        MessageBox.Show("The 3 Phase equipment" & """" + new_element.Description + """" + " cannot be connected to the DC system: " + db.Description, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        Exit Sub
+
+                    End If
+                End If
+            End If
             rvt_main.TreeView1.RaiseStartPastingTree()
             If new_element.Parent IsNot Nothing Then
                 If TypeOf (new_element.Parent) Is db Then
@@ -375,10 +388,10 @@ Partial Public Module Revit
                             Dim old_index As Integer = new_element.Index
                             new_element.Remove()
                             ' When a replaced circuit leaves a non-switchboard parent, spares hold
-                            ' its old slot. A single-phase circuit leaves two spares and any other
+                            ' its old slot. A three-phase circuit leaves three spares and any other
                             ' circuit leaves one.
                             If existing_index >= 0 Then
-                                For j As Integer = 0 To If(new_element.type = 1, 1, 0)
+                                For j As Integer = 0 To If(new_element.type = 3, 2, 0)
                                     Dim sp As New spare()
                                     If .type = 1 Then
                                         sp.__color = .Color
@@ -400,19 +413,6 @@ Partial Public Module Revit
                     End If
                 Else
                     new_element.Remove()
-                End If
-            End If
-            ' A three-phase circuit on a DC board is reported and not attached to the board.
-            If db IsNot Nothing AndAlso db.TreeNodeType = element.EnumTreeNodeType.Element Then
-                If DirectCast(db, element).DC OrElse db._TransformerDC Then
-                    If new_element.type = 3 Then
-                        If _MainForm.SplashScreenManager1.IsSplashFormVisible Then
-                            _MainForm.SplashScreenManager1.CloseWaitForm()
-                        End If
-                        MessageBox.Show("The 3 Phase equipment" & """" + new_element.Description + """" + " cannot be connected to the DC system: " + db.Description, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        Exit Sub
-
-                    End If
                 End If
             End If
             If db.isSwitchboard Then
