@@ -970,6 +970,7 @@ Partial Public Module Revit
                             End If
 
                             MessageBox.Show("The 3 Phase equipment: " & active_db.Description & " cannot be connected to the DC system: " & CType(parent, db).Description, "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            rvt_main.TreeView1.RaiseStopPastingTree()
                             Exit Sub
                         End If
                     End If
@@ -990,6 +991,7 @@ Partial Public Module Revit
 
                         End If
                         MessageBox.Show("The busbar section: " & active_db.Description & " cannot be connected. Make sure it is supplied by a busbar system or a busbar section", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        rvt_main.TreeView1.RaiseStopPastingTree()
                         Exit Sub
                     End If
                 End If
@@ -1003,6 +1005,7 @@ Partial Public Module Revit
 
                         End If
                         MessageBox.Show("The panel: " & active_db.Description & " cannot be connected directly to a busbar system. You need to use a busbar section first.", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        rvt_main.TreeView1.RaiseStopPastingTree()
                         Exit Sub
 
                     End If
@@ -1205,7 +1208,7 @@ Partial Public Module Revit
                         Next
                         If maxw > 0 Then
                             is_ways_based_on_slots = True
-                            x.Attribute("MaxWays").Value = maxw
+                            x.SetAttributeValue("MaxWays", maxw)
 
                         End If
                     End If
@@ -1224,10 +1227,10 @@ Partial Public Module Revit
             Next
 
 
-            ' Ascending by startSlot, with negative slots sorted to the end.
+            ' Ascending by startSlot, with negative, missing or empty slots sorted to the end.
             x_temp.Sort(Function(a, b)
-                            Dim start_slot_a As Integer = a.Attribute("startSlot").Value
-                            Dim start_slot_b As Integer = b.Attribute("startSlot").Value
+                            Dim start_slot_a As Integer = RvtStartSlotOf(a)
+                            Dim start_slot_b As Integer = RvtStartSlotOf(b)
                             If start_slot_a < 0 Then
                                 Return 1
                             ElseIf start_slot_b < 0 Then
@@ -1258,7 +1261,7 @@ Partial Public Module Revit
             ' one-pole circuit at slot 1 and a three-pole circuit at slot 4 give spaces at slots 2
             ' and 3, and then the next expected slot is 7.
             For Each x1 In x_temp
-                Dim start_slot_i As Integer = x1.Attribute("startSlot")
+                Dim start_slot_i As Integer = RvtStartSlotOf(x1)
                 ' A missing ph_label yields Nothing. In VB, Nothing = "" is True, so the poles
                 ' attribute then decides the label.
                 Dim ph_txt As String = x1.Attribute("ph_label")
@@ -1284,6 +1287,7 @@ Partial Public Module Revit
                         current_ph = getNextPhase(current_ph)
                     Next
                     x_temp_with_ways.Add(x1)
+                    current_ph = getNextPhase(ph_txt)
                 Else
                     x_temp_with_ways.Add(x1)
                     current_ph = getNextPhase(ph_txt)
@@ -1728,7 +1732,7 @@ Partial Public Module Revit
             If Not x.Attribute("mc_Board_sp") Is Nothing Then
                 Dim sp1 As Double = x.Attribute("mc_Board_sp").Value
                 If sp1 > 1 Then
-                    sp1 = 1 - sp1
+                    sp1 = sp1 / 100
                 End If
                 ' A fraction becomes a percentage; for example, 0.2 gives 20.
                 active_db.SpareLoadPercentage = 100 * sp1
@@ -2077,4 +2081,12 @@ Partial Public Module Revit
         End Try
 
     End Sub
+
+    Private Function RvtStartSlotOf(e As XElement) As Integer
+        Dim slot As Double
+        If e.Attribute("startSlot") Is Nothing OrElse Not Double.TryParse(e.Attribute("startSlot").Value, slot) Then
+            Return -1
+        End If
+        Return CInt(slot)
+    End Function
 End Module
