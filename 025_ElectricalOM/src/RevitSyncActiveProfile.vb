@@ -141,6 +141,7 @@ Public Class RevitSyncActiveProfile
 
             'updates Families Profile
             RefreshFamilies()
+            If ListBox1.SelectedIndex >= Families.Count Then Exit Sub
 
             ' The profile is reread from the file here, so changes saved since the dialog opened
             ' are applied.
