@@ -211,7 +211,7 @@ Public Class SchematicLabelsHeight
                     End If
                 Next
 
-            ElseIf Not TypeOf (CType(main._TreeView1, ElectricalOMCommon.Tree.TreeView).SelectedNode) Is spare AndAlso CType(main._TreeView1, ElectricalOMCommon.Tree.TreeView).SelectedNode IsNot Nothing AndAlso CType(main._TreeView1, ElectricalOMCommon.Tree.TreeView).SelectedNode.ExtendedTag IsNot Nothing Then
+            ElseIf Not TypeOf (CType(main._TreeView1, ElectricalOMCommon.Tree.TreeView).SelectedNode) Is spare AndAlso CType(main._TreeView1, ElectricalOMCommon.Tree.TreeView).SelectedNode IsNot Nothing AndAlso CType(main._TreeView1, ElectricalOMCommon.Tree.TreeView).SelectedNode.ExtendedTag IsNot Nothing AndAlso CType(main._TreeView1, ElectricalOMCommon.Tree.TreeView).SelectedNode.ExtendedTag.Internal IsNot Nothing Then
                 SchematicLabelsHeight.SetLabel(main, CType(CType(main._TreeView1, ElectricalOMCommon.Tree.TreeView).SelectedNode.ExtendedTag.Internal, VDFTypes.BaseShape), CType(main._TreeView1, ElectricalOMCommon.Tree.TreeView).SelectedNode)
             End If
         Else
