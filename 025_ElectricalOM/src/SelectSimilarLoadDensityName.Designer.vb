@@ -201,7 +201,7 @@ Partial Class SelectSimilarLoadDensityName
         '
         'ButtonSeletc1
         '
-        Me.ButtonSeletc1.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ButtonSeletc1.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ButtonSeletc1.Location = New System.Drawing.Point(360, 28)
         Me.ButtonSeletc1.Name = "ButtonSeletc1"
         Me.ButtonSeletc1.Size = New System.Drawing.Size(38, 23)
@@ -210,7 +210,7 @@ Partial Class SelectSimilarLoadDensityName
         '
         'ButtonSelectExtra
         '
-        Me.ButtonSelectExtra.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ButtonSelectExtra.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ButtonSelectExtra.Location = New System.Drawing.Point(360, 61)
         Me.ButtonSelectExtra.Name = "ButtonSelectExtra"
         Me.ButtonSelectExtra.Size = New System.Drawing.Size(38, 23)
