@@ -17,19 +17,13 @@ Public Class SelectSimilarLoadDensityName
     Private Sub CheckBoxAssignDensityTypes_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxAssignDensityTypes.CheckedChanged
         Me.GroupBox2.Visible = Me.CheckBoxAssignDensityTypes.Checked
     End Sub
-    ''' <summary>
-    ''' True only from a picker button click until the next FormClosing.
-    ''' </summary>
-    Private cancel_close As Boolean
     Private Sub ButtonSeletc1_Click(sender As Object, e As EventArgs) Handles ButtonSeletc1.Click
         Dim f As New LoadDensityTemplates
         If f.ShowDialog(Me) = DialogResult.OK Then
             Me.TextBoxAssignType1.Text = f.TreeView1.SelectedNode.Text
             Me.TextBoxAssignType1.Tag = f.TreeView1.SelectedNode.Tag
         End If
-        ' The designer sets this button's DialogResult to Cancel, so the click also starts closing
-        ' this dialog; the flag makes FormClosing block that one close.
-        cancel_close = True
+        f.Dispose()
     End Sub
 
     Private Sub ButtonSelectExtra_Click(sender As Object, e As EventArgs) Handles ButtonSelectExtra.Click
@@ -38,13 +32,6 @@ Public Class SelectSimilarLoadDensityName
             Me.TextBoxAssignTypeExtra.Text = f.TreeView1.SelectedNode.Text
             Me.TextBoxAssignTypeExtra.Tag = f.TreeView1.SelectedNode.Tag
         End If
-        cancel_close = True
-    End Sub
-
-    Private Sub SelectSimilarLoadDensityName_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        e.Cancel = cancel_close
-        ' Reset after one use so only the close from a picker button is blocked; OK, Cancel and
-        ' the title bar still close normally.
-        cancel_close = False
+        f.Dispose()
     End Sub
 End Class
