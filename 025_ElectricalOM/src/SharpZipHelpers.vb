@@ -38,6 +38,10 @@ Public NotInheritable Class SharpZipHelpers
 
                         MessageBox.Show("Error saving: " & ex.Message)
                         Try
+                            writer.Dispose()
+                        Catch
+                        End Try
+                        Try
                             fs.Close()
                         Catch
                         End Try
