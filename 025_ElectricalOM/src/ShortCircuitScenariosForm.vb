@@ -146,8 +146,8 @@ Public Class ShortCircuitScenariosForm
                 l.Add(New ElectricalOMCommon.ShortCircuitCalc With {.ScenarioKey = s.Key, .IscEnd = el.maxIscNonLimited, .IscStart = el.NonLimitedIscMaxStartingPoint, .IscEndLim = el.LimitedFaults_IscMax, .IscStartLim = el.LimitedIscMaxStartingPoint, .BackUpkA = el.reinforced_KA})
             End If
         Next
-        ' Selects the last list index.
-        refreshList(_main.ProjectData.ShortCircuitSchenarios.Count - 1)
+        ' Selects the list index of the new scenario.
+        refreshList(New List(Of ElectricalOMCommon.ShortCircuitScenario)(_main.ProjectData.ShortCircuitSchenarios.Values).IndexOf(s))
     End Sub
 
     ''' <summary>
@@ -323,6 +323,7 @@ Public Class ShortCircuitScenariosForm
                     l = el.IscScenarios
                 End If
                 If el.IscScenarios IsNot Nothing Then
+                    Dim found As Boolean = False
                     For Each i As ElectricalOMCommon.ShortCircuitCalc In el.IscScenarios
                         If i.ScenarioKey = s.Key Then
                             i.IscEnd = el.maxIscNonLimited
@@ -330,9 +331,11 @@ Public Class ShortCircuitScenariosForm
                             i.IscEndLim = el.LimitedFaults_IscMax
                             i.IscStartLim = el.LimitedIscMaxStartingPoint
                             i.BackUpkA = el.reinforced_KA
+                            found = True
                             Exit For
                         End If
                     Next
+                    If Not found Then l.Add(New ElectricalOMCommon.ShortCircuitCalc With {.ScenarioKey = s.Key, .IscEnd = el.maxIscNonLimited, .IscStart = el.NonLimitedIscMaxStartingPoint, .IscEndLim = el.LimitedFaults_IscMax, .IscStartLim = el.LimitedIscMaxStartingPoint, .BackUpkA = el.reinforced_KA})
                 End If
             End If
         Next
