@@ -42,6 +42,7 @@ Public Class SingleCableCalcWiz
 
         ProtectiveDeviceSelectorControl1.setLang()
         ProtectiveDeviceSelector3.setLang()
+        ProtectiveDeviceSelectorControl2.setLang()
 
 
         ' The third argument is True only for the selector shown when the phase list is on DC
