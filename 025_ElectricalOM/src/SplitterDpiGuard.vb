@@ -73,8 +73,8 @@ Friend NotInheritable Class SplitterDpiGuard
 				' Example: width 1 going from 144 to 96 DPI gives factor 0.667, which is under
 				' 0.75, so the width becomes Ceiling(1.125) = 2.
 				Dim width As Integer = CInt(Math.Ceiling(MinScaledWidth / factor))
-				sc.SplitterWidth = width
 				TraceWiden(sc, width, factor)
+				sc.SplitterWidth = width
 			End If
 			If c.HasChildren Then Widen(c, factor)
 		Next
@@ -82,6 +82,6 @@ Friend NotInheritable Class SplitterDpiGuard
 
 	<System.Diagnostics.Conditional("DEBUG")>
 	Private Shared Sub TraceWiden(split As SplitContainer, width As Integer, factor As Double)
-		Debug.WriteLine($"{split.GetType().Name} Name=[{split.Name}] Parent=[{split.Parent.Name}]" & $" was {CDbl(split.SplitterWidth) / factor} now {width} after factor {factor}")
+		Debug.WriteLine($"{split.GetType().Name} Name=[{split.Name}] Parent=[{split.Parent.Name}]" & $" was {split.SplitterWidth} now {width} after factor {factor}")
 	End Sub
 End Class
