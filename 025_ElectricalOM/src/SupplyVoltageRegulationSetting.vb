@@ -84,9 +84,9 @@ Public Class SupplyVoltageRegulationSetting
         TextBoxImpedance.Text = Math.Round(impedance, 4)
 
         Dim sys_sin As Double = Math.Acos(pf)
-        ' Math.Sin(Math.Acos(pf)) is sin φ. Example: I = 100 A, R = 0.01 Ω, X = 0.02 Ω, pf 0.8
-        ' gives 100 × (0.008 + 0.012) = 2.0 V plus 0.005 × (1.6 − 0.6)² = 0.005 V, so 2.005 V.
-        Dim reg_no_harmonics As Double = load_Amps * (r_ef * pf + x_ef * Math.Sin(sys_sin)) + 0.005 * (Math.Pow(load_Amps * x_ef * pf - load_Amps * r_ef * Math.Sin(sys_sin), 2))
+        ' Math.Sin(Math.Acos(pf)) is sin φ. Example: I = 100 A, R = 0.01 Ω, X = 0.02 Ω, pf 0.8, V = 100 V
+        ' gives 100 × (0.008 + 0.012) = 2.0 V plus (1.6 − 0.6)² / (2 × 100) = 0.005 V, so 2.005 V.
+        Dim reg_no_harmonics As Double = load_Amps * (r_ef * pf + x_ef * Math.Sin(sys_sin)) + (Math.Pow(load_Amps * x_ef * pf - load_Amps * r_ef * Math.Sin(sys_sin), 2)) / (2 * voltage)
         TextBoxRegVolts.Text = Math.Round(reg_no_harmonics, 4)
         Dim reg_no_harmonics_percent As Double = 100 * reg_no_harmonics / voltage
         TextBoxRegPer.Text = Math.Round(reg_no_harmonics_percent, 4)
