@@ -215,7 +215,7 @@ Public Class SystemDetailsControl
         Dim previous As ElectricalOMCommon.DiversityTemplate = Nothing
         ' Captured before the dialog, because LoadDiversityCombo rebuilds _templates afterwards.
         If ComboBox1.SelectedIndex > 0 Then previous = _templates(ComboBox1.SelectedIndex - 1)
-        Dim d1 = New DiversitySettings
+        Using d1 As New DiversitySettings
         If d1.ShowDialog(Me) = DialogResult.OK Then
             ' keep the choice; a library template follows a possible update of the library
             LoadDiversityCombo(previous, previous IsNot Nothing AndAlso previous IsNot _ownCopy)
@@ -227,6 +227,7 @@ Public Class SystemDetailsControl
                 RaiseEventChange()
             End If
         End If
+        End Using
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
