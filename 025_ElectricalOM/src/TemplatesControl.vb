@@ -650,11 +650,14 @@ Public Class TemplatesControl
                     db._serialize_copied_couplings = True
                     Try
                         serializer.Serialize(stream, objectgraph)
+                    Catch
+                        Me._main.Cursor = Cursors.Default
+                        Throw
                     Finally
                         db._serialize_copied_couplings = False
+                        stream.Close()
                     End Try
 
-                    stream.Close()
                     _main._schematics_control._ptr_root._finish_serialization()
 
                     Dim result As String = "Template added"
@@ -735,8 +738,9 @@ Public Class TemplatesControl
                 Else
                     Throw
                 End If
+            Finally
+                stream.Close()
             End Try
-            stream.Close()
 
             _main._schematics_control._ptr_root._finish_deserialization_internal()
             If TypeOf (objectgraph) Is element Then
@@ -990,7 +994,8 @@ Public Class TemplatesControl
             saveFileDialog.OverwritePrompt = True
 
             If saveFileDialog.ShowDialog(Me) = DialogResult.OK Then
-                Using archive As IO.Compression.ZipArchive = IO.Compression.ZipFile.Open(saveFileDialog.FileName, IO.Compression.ZipArchiveMode.Update)
+                If File.Exists(saveFileDialog.FileName) Then File.Delete(saveFileDialog.FileName)
+                Using archive As IO.Compression.ZipArchive = IO.Compression.ZipFile.Open(saveFileDialog.FileName, IO.Compression.ZipArchiveMode.Create)
                     For Each filePath As String In IO.Directory.GetFiles(ElectricalOMCommon.Directories.Dir.Templates.ToString)
                         Dim fileName As String = IO.Path.GetFileName(filePath)
                         Using entryStream As IO.Stream = archive.CreateEntry(fileName).Open()
@@ -1060,7 +1065,7 @@ Public Class TemplatesControl
                                         If promptifreplaceall AndAlso result = DialogResult.Yes Then
                                             replaceFileGuid.Add(templateFile, templateFile) 'replace the existing files
                                         Else
-                                            replaceFileGuid.Add(templateFile, Functions.getGUID(False)) 'keep original name
+                                            replaceFileGuid.Add(templateFile, Functions.getGUID(False) & ".eom_template") 'keep original name
                                         End If
                                         'copy the file, always import the template file to templates directory
                                         Using entryStream As IO.Stream = entry.Open()
