@@ -199,14 +199,14 @@ Module TySoftExport
             ' RCD checks
             Dim MCBRCB As Boolean = element.useCPD AndAlso element.DeviceInSC.IDn_RCD(element.DeviceSettings) > 0
             ' A separate RCD takes precedence. Otherwise a protective device with a residual
-            ' rating above zero also reads from DeviceInRCD. Any other device leaves the fields
+            ' rating above zero reads from DeviceInSC. Any other device leaves the fields
             ' empty.
             xTR.SetElementValue("RCDBSEN", If(element.use_rcd, element.DeviceInRCD.DeviceFamelyParent.Compliance,
-                If(MCBRCB, element.DeviceInRCD.DeviceFamelyParent.Compliance, "")))
+                If(MCBRCB, element.DeviceInSC.DeviceFamelyParent.Compliance, "")))
             xTR.SetElementValue("RCDTYPE", If(element.use_rcd, element.rcd_classification_type,
                 If(MCBRCB, element.rcbo_type, "")))
             xTR.SetElementValue("RCDRATING", If(element.use_rcd, element.DeviceInRCD.Rating,
-                If(MCBRCB, element.DeviceInRCD.Rating, "")))
+                If(MCBRCB, element.DeviceInSC.Rating, "")))
 
         End If
     End Sub
