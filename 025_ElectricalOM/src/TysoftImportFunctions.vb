@@ -38,7 +38,7 @@ Module TysoftImportFunctions
                 ' element matches no branch when the loop reaches it, so it is read only here.
                 Dim s As String = x.Name.ToString.ToLower.Replace("continuation", "").Replace("_main", "")
                 x = getXElement(xml.Root, "continuation" & s & "_testresults")
-                setElements_From_TestResult(x, currentDB)
+                If x IsNot Nothing Then setElements_From_TestResult(x, currentDB)
             ElseIf x.Name.ToString.ToLower = "observations" Then
                 SetObservationsTysoft(x, currentDB)
             ElseIf x.Name.ToString.ToLower = "testinstruments" Then
@@ -563,7 +563,7 @@ Module TysoftImportFunctions
                     ' the L2 row is dropped, and this row is never added.
                     If e._type = 1 Then
                         ' check if joined
-                        If (CheckNotInUse(e._Description) AndAlso e.__color = Color.Gray) OrElse CompareIdentical(rdp, ydp, bdp) Then
+                        If (CheckNotInUse(e._Description) AndAlso e.__color = Color.Gray AndAlso rdp IsNot Nothing) OrElse CompareIdentical(rdp, ydp, bdp) Then
                             ' in this case, all lines joined
                             rdp._type = 3
                             rdp._CPDPoles = "3"
