@@ -51,6 +51,9 @@ Public Class UnhandleExceptionMessage
                 ' This jumps to the label before Next, skipping Exit For, so a failed attempt
                 ' retries instead of ending the loop.
                 GoTo 1
+            Finally
+                If Mail IsNot Nothing Then Mail.Dispose()
+                If SMTP IsNot Nothing Then SMTP.Dispose()
             End Try
 
             Exit For
@@ -135,7 +138,7 @@ Public Class UnhandleExceptionMessage
         ' Each ampersand in the message, licence client and report becomes " and " so it cannot
         ' start a new query parameter. The message rides inside the SERIALNUMBER value and the
         ' report inside the FULLNAME value, each in square brackets.
-        lnk = lnk2 & FingerPrint.Value2() & "&SERIALNUMBER=ElectricalOM_" & stateVars!serialnumber & " [msg: " & Me.exeption.Message.ToString().Replace("&", " and ") & " ]" & "&FULLNAME=" & stateVars!LisenceClient.ToString().Replace("&", " and ") & " [report: " & _text.ToString().Replace("&", " and ") & "]"
+        lnk = lnk2 & FingerPrint.Value2() & "&SERIALNUMBER=" & Net.WebUtility.UrlEncode("ElectricalOM_" & stateVars!serialnumber & " [msg: " & If(Me.exeption Is Nothing, "", Me.exeption.Message).ToString().Replace("&", " and ") & " ]") & "&FULLNAME=" & Net.WebUtility.UrlEncode(stateVars!LisenceClient.ToString().Replace("&", " and ") & " [report: " & _text.ToString().Replace("&", " and ") & "]")
 
         Try
             ' Only the exact reply "OK" counts as success. Any other reply shows message [1], and
