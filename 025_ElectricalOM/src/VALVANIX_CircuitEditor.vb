@@ -164,7 +164,7 @@ Public Class VALVANIX_CircuitEditor
                 End If
             Else
                 For Each ft As VALVANIXLoadType In ComboBoxLoadType.Items
-                    If ft.ID = elt Then
+                    If ft.EOM = elt Then
                         ComboBoxLoadType.SelectedItem = ft
                         Exit For
                     End If
@@ -181,6 +181,7 @@ Public Class VALVANIX_CircuitEditor
     Private Sub ButtonEditTypes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEditTypes.Click
         Dim form As New VALVANIXLoadTypesEditor
         form.ShowDialog(Me)
+        form.Dispose()
         ' Clearing the cached types makes getVALVANIXTypes reload what the dialog changed.
         GlobalData._valvanixTypes = Nothing
         fcs = GlobalData.getVALVANIXTypes()
@@ -225,7 +226,7 @@ Public Class VALVANIX_CircuitEditor
             Dim v = DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
             ' Only a value that converts to a positive integer is kept. For example "abc", "-3"
             ' and "0.4" all become 0.
-            If Not v Is Nothing AndAlso v.ToString.Length > 0 AndAlso IsNumeric(v) AndAlso CInt(v) > 0 Then
+            If Not v Is Nothing AndAlso v.ToString.Length > 0 AndAlso IsNumeric(v) AndAlso CDbl(v) > 0 AndAlso CDbl(v) <= Integer.MaxValue AndAlso CInt(v) > 0 Then
                 _irv = True
             End If
 
