@@ -853,10 +853,14 @@ Partial Public Class VELROTEC_FORMS
             under_paint = False
             ' The panel receives the bitmap only after every row and the watermark are drawn, so
             ' it never shows a half-filled page.
+            Dim oldImage As Image = w.BackgroundImage
             w.BackgroundImage = bmp
+            If oldImage IsNot Nothing AndAlso oldImage IsNot Me.Panel_999.BackgroundImage Then oldImage.Dispose()
 
 
         End If
+        grPanel.Dispose()
+        If ListView1.SelectedIndices.Count = 0 Then bmp.Dispose()
 
     End Sub
 
