@@ -520,7 +520,7 @@ Partial Public Class VELROTEC_FORMS
                             Else
                                 MessageBox.Show("Δεν υπάρχουν κυκλώματα στο " + itemDB.Description + ". Παρουσίαση κεντρικής παροχής", "Μήνυμα", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End If
-                            ComboBox1.SelectedIndex = 1
+                            ComboBox1.SelectedIndex = 2
                             FlagListViewInternalClean = False
                             Exit Sub
                         End If
