@@ -62,7 +62,7 @@ Partial Public Class VELROTEC_FORMS
                     If increaseNum = 3 Then
                         If newpanelfield_count > TotalFieldsNum Then
                             fieldsNum += TotalFieldsNum - (newpanelfield_count - 3)
-                            newpanelfield_count = 0
+                            newpanelfield_count = 3
                         End If
 
                     End If
