@@ -316,6 +316,7 @@ Partial Public Class VELROTEC_FORMS
                 End If
             End If
         Catch ex As Exception
+            toBmp = False
             If lang = "_en" Then
                 MessageBox.Show("Extraction error (" & ex.Message & ")")
             Else
@@ -359,6 +360,7 @@ Partial Public Class VELROTEC_FORMS
         End If
         underMultiblePrint = True
         ps.ShowDialog()
+        ps.Dispose()
         underMultiblePrint = False
         RadioButton1_CheckedChanged(Nothing, Nothing)
         Panel1.Visible = False
