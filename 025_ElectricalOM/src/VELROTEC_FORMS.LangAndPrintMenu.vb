@@ -155,17 +155,17 @@ Partial Public Class VELROTEC_FORMS
                     If delta = 3 Then
                         If enter > 9 Then
                             lineCounterVELROTEC = lineCounterVELROTEC + (9 - (enter - 3))
-                            enter = 0
+                            enter = 3
                         End If
                         ' Same padding rule for the 21-line layout.
                         If enter21 > 21 Then
                             lineCounterHMY = lineCounterHMY + (21 - (enter21 - 3))
-                            enter21 = 0
+                            enter21 = 3
                         End If
                         ' Same padding rule for the 24-line layout.
                         If enter24 > 24 Then
                             lineCounterTEST = lineCounterTEST + (24 - (enter24 - 3))
-                            enter24 = 0
+                            enter24 = 3
                         End If
                     End If
 
