@@ -1,4 +1,5 @@
 Imports ElectricalOMCommon
+Imports System.Linq
 
 Partial Public Class VELROTEC_FORMS
     Inherits System.Windows.Forms.Form
@@ -31,7 +32,7 @@ Partial Public Class VELROTEC_FORMS
         ' DynamicPanels must already exist before this is called.
         DynamicPanels.Clear()
 
-        For Each ctrl As Control In SplitContainer1.Panel2.Controls
+        For Each ctrl As Control In SplitContainer1.Panel2.Controls.Cast(Of Control)().ToList()
             If ctrl.Name.Contains("Dynamic") Then
                 ctrl.Dispose()
             End If
@@ -89,7 +90,7 @@ Partial Public Class VELROTEC_FORMS
                             ' line.
                             num_of_panels += max_elmn_in_panel - (line_cnt - 3)
 
-                            line_cnt = 0
+                            line_cnt = 3
                         End If
                     End If
 
@@ -132,7 +133,7 @@ Partial Public Class VELROTEC_FORMS
                         If line_cnt > max_elmn_in_panel Then
                             num_of_panels += max_elmn_in_panel - (line_cnt - 3)
 
-                            line_cnt = 0
+                            line_cnt = 3
                         End If
                     End If
 
