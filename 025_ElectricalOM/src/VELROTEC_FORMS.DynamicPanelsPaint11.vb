@@ -31,6 +31,7 @@ Partial Public Class VELROTEC_FORMS
         ' and earlier drawings do not pile up on Panel_9999999.
         Dim pageBitmap As New Bitmap(Panel_9999999.BackgroundImage)
         g = Graphics.FromImage(pageBitmap)
+        Try
 
         ' under_paint stays True while drawing and is cleared just before the image is assigned.
         ' An exception in between leaves it True.
@@ -160,16 +161,16 @@ Partial Public Class VELROTEC_FORMS
             ' line.
             Dim apodekti_ze As String = "....."
             Dim apodekti_re As String = "....."
-            ' Index 0 underlines "TT" and fills Ze; any other index underlines "TN-C-S" and fills
+            ' Index 0 underlines "TN-C-S" and fills Ze; any other index underlines "TT" and fills
             ' Re.
             If Supply.systima_paroxis_index = 0 Then
                 apodekti_ze = db.VELROTECZe
-                g.DrawString("TN-C-S / ", New Font("Times", 9, FontStyle.Regular), Brushes.Black, newCustomerX + 100, tb.Top)
-                g.DrawString("TT", New Font("Times", 9, FontStyle.Underline), Brushes.Black, newCustomerX + 148, tb.Top)
-            Else
-                apodekti_re = db.VELROTECRe
                 g.DrawString("TN-C-S", New Font("Times", 9, FontStyle.Underline), Brushes.Black, newCustomerX + 100, tb.Top)
                 g.DrawString("/ TT", New Font("Times", 9, FontStyle.Regular), Brushes.Black, newCustomerX + 148, tb.Top)
+            Else
+                apodekti_re = db.VELROTECRe
+                g.DrawString("TN-C-S / ", New Font("Times", 9, FontStyle.Regular), Brushes.Black, newCustomerX + 100, tb.Top)
+                g.DrawString("TT", New Font("Times", 9, FontStyle.Underline), Brushes.Black, newCustomerX + 148, tb.Top)
             End If
 
             tb = TextBox162
@@ -396,7 +397,7 @@ Partial Public Class VELROTEC_FORMS
                     ' description is at most 165 px wide. An empty string keeps 8 pt. Text that
                     ' would not fit even at 0.5 pt reaches size 0, which the Font constructor
                     ' rejects with an ArgumentException.
-                    While g.MeasureString(elem.Description, New Font("Arial", sizeOfFont, FontStyle.Bold)).Width > 165
+                    While MeasureBoldArialWidth(g, elem.Description, sizeOfFont) > 165
                         sizeOfFont = sizeOfFont - 0.5
                     End While
 
@@ -830,10 +831,20 @@ skip_advanced_functions:
 
         ' The finished copy becomes this panel's background; Panel_9999999 keeps the blank
         ' template.
+        Dim oldImage As Image = direct_parents_panel.BackgroundImage
         direct_parents_panel.BackgroundImage = pageBitmap
+        If oldImage IsNot Nothing AndAlso oldImage IsNot Panel_9999999.BackgroundImage AndAlso oldImage IsNot pageBitmap Then oldImage.Dispose()
 
-
+        Finally
+            g.Dispose()
+        End Try
     End Sub
+
+    Private Function MeasureBoldArialWidth(g As Graphics, text As String, size As Single) As Single
+        Using measureFont As New Font("Arial", size, FontStyle.Bold)
+            Return g.MeasureString(text, measureFont).Width
+        End Using
+    End Function
 
 
 End Class
