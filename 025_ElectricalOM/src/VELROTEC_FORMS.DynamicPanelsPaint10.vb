@@ -7,13 +7,13 @@ Partial Public Class VELROTEC_FORMS
     ''' a licence watermark. It then sets the result as the selected panel's background.
     ''' </summary>
     Private Sub Dynamic_panels_paint10()
+        Dim temp_gr As Graphics = Nothing
         Try
             If ListView1.SelectedIndices.Count = 0 Then Exit Sub
             ' Drawing goes onto a new bitmap built from the Panel_99999 template, so the
             ' template image itself is left unchanged. Every call starts again from the blank
             ' template.
             Dim im_temp As New Bitmap(Panel_99999.BackgroundImage)
-            Dim temp_gr As Graphics
             Dim K As Integer
             temp_gr = Graphics.FromImage(im_temp)
             under_paint = True
@@ -172,7 +172,7 @@ Partial Public Class VELROTEC_FORMS
                                 ' Black is L2 and Gray is L3. White is three-phase or a
                                 ' two-phase socket. Any other colour draws no reference, but
                                 ' the row is still counted below.
-                                If ele.Color = Color.White Then
+                                If ele.Color = Color.White AndAlso Not (CType(ele, TreeNode).Name.StartsWith("Spare") AndAlso printSpare(ele) = False) Then
                                     If ele.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.SocketOutlet AndAlso ele.TypeElement.ThreePhaseSetting = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TwoPhases Then
                                         Dim tmp_fnt_sz As Single = 8.0
                                         ' A two-phase socket takes one row, and its reference
@@ -443,6 +443,8 @@ Partial Public Class VELROTEC_FORMS
         Catch ex As Exception
             ' Errors are written to the log only. Nothing is shown to the user.
             ElectricalOMCommon.Functions.WriteToErrorLogPlanDesign(ex.Message, ex.StackTrace)
+        Finally
+            If temp_gr IsNot Nothing Then temp_gr.Dispose()
         End Try
     End Sub
 
