@@ -23,6 +23,7 @@ Partial Public Class VELROTEC_FORMS_17
                 ' number drawn above.
                 active_db = DBs(0)
             Catch ex As Exception
+                Me.under_paint = False
                 Exit Sub
             End Try
 
