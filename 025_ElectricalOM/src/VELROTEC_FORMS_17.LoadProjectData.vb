@@ -581,7 +581,7 @@ Partial Public Class VELROTEC_FORMS_17
                 If ActiveSupply.CableSelectionMeterTail.Parallel > 1 Then ParallelstrCounter = Supply.CableSelectionMeterTail.Parallel & "x" & ParallelstrCounter
                 TextBox152.Text = ParallelstrCounter & Supply.CableSelectionMeterTail.S & "mm²"
             Else 'Unknown Cable
-                TextBox84.Text = Functions.getTypeOFCable(db, False) & "/"
+                TextBox152.Text = Functions.getTypeOFCable(db, False) & "/"
                 If db.ParallelCables > 1 Then TextBox152.Text &= db.ParallelCables & "x"
                 TextBox152.Text &= Math.Round(db.s1, 2) & "mm²"
                 ' Tails show no CPC. Any other db shows its protective conductor area, even when
