@@ -56,6 +56,7 @@ Partial Public Class VELROTEC_FORMS_17
                 End If
             End If
         Catch ex As Exception
+            toBmp = False
             If lang = "_en" Then
                 MessageBox.Show("Extraction error (" & ex.Message & ")")
             Else
@@ -98,6 +99,7 @@ Partial Public Class VELROTEC_FORMS_17
         ' underMultiblePrint is True only while the modal print selector is open.
         underMultiblePrint = True
         printSelector.ShowDialog()
+        printSelector.Dispose()
         underMultiblePrint = False
         ' The current page is rebuilt after the selector closes, and multiple-page mode is turned
         ' off.
