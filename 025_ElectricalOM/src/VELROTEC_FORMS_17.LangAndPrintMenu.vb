@@ -138,7 +138,7 @@ Partial Public Class VELROTEC_FORMS_17
                 ' the element moves whole to the next page. Example: limit 20, total 19 before it
                 ' and 22 after, padding 20 - 19 = 1.
                 pgTotal += (pageLimits - (TotalPgTotal - 3))
-                TotalPgTotal = 0
+                TotalPgTotal = 3
                 pageLimits = page_limits_extra
                 extraPage += 1
                 pageCount += 1
@@ -180,7 +180,7 @@ Partial Public Class VELROTEC_FORMS_17
                     End If
                     If type = 3 AndAlso TotalPgTotal > pageLimits AndAlso el.Index > 0 AndAlso el.Index < DB.Nodes.Count - 1 Then
                         otherPgTotal += (pageLimits - (TotalPgTotal - 3))
-                        TotalPgTotal = 0
+                        TotalPgTotal = 3
                         pageLimits = page_limits_extra
                         extraPage += 1
                         pageCount += 1
