@@ -1614,6 +1614,10 @@ decrease_max_fontsize:
                 TextBox208.Text = ""
                 TextBox208.Visible = False
             End If 'VoidPrint
+            If screenBMP IsNot Nothing Then
+                gr.Dispose()
+                screenBMP.Dispose()
+            End If
         End If
 
     End Sub
