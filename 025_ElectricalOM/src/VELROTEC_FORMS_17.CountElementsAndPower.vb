@@ -179,9 +179,9 @@ Partial Public Class VELROTEC_FORMS_17
                             ElseIf (d1.Inn <= 32 Or d1.Inn <= 30) And Not (isElementHMEquipment(kind, type) Or (type = 1 And kind = "25") Or (type = 3 And (kind = "7" Or kind = "8" Or kind = "11"))) Then
                                 e2 = 6 * V
                             Else
-                                ' Above 32 A the value is Inn/5 rounded, with no phase factor.
-                                ' Example: 63 A gives 13.
-                                e2 = myRound(d1.Inn / 5, 0)
+                                ' Above 32 A the value is Inn/5 rounded, times 3 for three-phase.
+                                ' Example: 63 A single-phase gives 13.
+                                e2 = myRound(d1.Inn / 5, 0) * V
                             End If
 
                             ' Zero kVA is left out of the tally. Each distinct kVA value becomes a
