@@ -75,7 +75,7 @@ Partial Public Class VELROTEC_FORMS_17
     Private Sub VELROTEC_FORMS_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Auto-save is switched back on before any early return, so every close path restores it.
-        ' This includes Cancel, which keeps the form open with auto-save on.
+        ' Cancel keeps the form open and switches auto-save off again.
         ElectricalOMCommon.Functions.DisableAutoSave = False
 
         ' When okcancelClicked is set, the prompt is skipped and DialogResult is left unchanged.
@@ -108,6 +108,7 @@ Partial Public Class VELROTEC_FORMS_17
             ElseIf ans_ = DialogResult.Cancel Then
                 ' Cancel keeps the form open and leaves the panel lists intact.
                 e.Cancel = True
+                DisableAutoSave = True
             End If
         Else
             If DynamicPanels IsNot Nothing Then DynamicPanels.Clear()
