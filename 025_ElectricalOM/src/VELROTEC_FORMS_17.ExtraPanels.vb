@@ -82,7 +82,7 @@ Partial Public Class VELROTEC_FORMS_17
                                 rows += max - (rows_after - 3)
                                 max = page_limits_extra
 
-                                rows_after = 0
+                                rows_after = 3
                                 total_pages += 1
                             End If
 
@@ -125,7 +125,7 @@ Partial Public Class VELROTEC_FORMS_17
                                 rows += max - (rows_after - 3)
                                 max = page_limits_extra
 
-                                rows_after = 0
+                                rows_after = 3
                                 total_pages += 1
                             End If
 
@@ -275,7 +275,7 @@ Partial Public Class VELROTEC_FORMS_17
                                 rows += max - (rows_after - 3)
                                 max = page_limits_extra
 
-                                rows_after = 0
+                                rows_after = 3
                                 total_pages += 1
                             End If
 
@@ -316,7 +316,7 @@ Partial Public Class VELROTEC_FORMS_17
                                 rows += max - (rows_after - 3)
                                 max = page_limits_extra
 
-                                rows_after = 0
+                                rows_after = 3
                                 total_pages += 1
                             End If
 
