@@ -376,17 +376,18 @@ Partial Public Class editsupply
             Ipn = Ip : Rpn = Rp : Xpn = Xp
         ElseIf (ComboBox4.SelectedIndex > 2) Then
             ' Each empty box falls back to the value stored on supply. CDbl raises
-            ' InvalidCastException on text that is not a number.
+            ' InvalidCastException on text that is not a number. An impedance box still showing the
+            ' last computed value (which may include cables) yields its source-only snapshot.
             If (TextBoxIsc3ph.Text.Length = 0) Then Ip = supply._imax1 Else Ip = CDbl(TextBoxIsc3ph.Text)
-            If (TextBoxRp.Text.Length = 0) Then Rp = supply.Re_circuit Else Rp = CDbl(TextBoxRp.Text)
-            If (TextBoxXp.Text.Length = 0) Then Xp = supply.Xe_circuit Else Xp = CDbl(TextBoxXp.Text)
+            If (TextBoxRp.Text.Length = 0) Then Rp = supply.Re_circuit Else Rp = If(TextBoxRp.Text = CStr(System.Math.Round(Rp, 6)), RpOriginal, CDbl(TextBoxRp.Text))
+            If (TextBoxXp.Text.Length = 0) Then Xp = supply.Xe_circuit Else Xp = If(TextBoxXp.Text = CStr(System.Math.Round(Xp, 6)), XpOriginal, CDbl(TextBoxXp.Text))
             If (TextBoxIsc1ph.Text.Length = 0) Then Ipn = supply._imax1n Else Ipn = CDbl(TextBoxIsc1ph.Text)
-            If (TextBoxRpn.Text.Length = 0) Then Rpn = supply.Rpn_circuit Else Rpn = CDbl(TextBoxRpn.Text)
-            If (TextBoxXpn.Text.Length = 0) Then Xpn = supply.Xpn_circuit Else Xpn = CDbl(TextBoxXpn.Text)
+            If (TextBoxRpn.Text.Length = 0) Then Rpn = supply.Rpn_circuit Else Rpn = If(TextBoxRpn.Text = CStr(System.Math.Round(Rpn, 6)), RpnOriginal, CDbl(TextBoxRpn.Text))
+            If (TextBoxXpn.Text.Length = 0) Then Xpn = supply.Xpn_circuit Else Xpn = If(TextBoxXpn.Text = CStr(System.Math.Round(Xpn, 6)), XpnOriginal, CDbl(TextBoxXpn.Text))
             '< Earth Fault Loop
             If (TextBoxIef.Text.Length = 0) Then Ief = supply._imax2 Else Ief = CDbl(TextBoxIef.Text)
-            If (TextBoxRef.Text.Length = 0) Then Ref = supply.Re_earth Else Ref = CDbl(TextBoxRef.Text)
-            If (TextBoxXef.Text.Length = 0) Then Xef = supply.Xe_earth Else Xef = CDbl(TextBoxXef.Text)
+            If (TextBoxRef.Text.Length = 0) Then Ref = supply.Re_earth Else Ref = If(TextBoxRef.Text = CStr(System.Math.Round(Ref, 6)), RefOriginal, CDbl(TextBoxRef.Text))
+            If (TextBoxXef.Text.Length = 0) Then Xef = supply.Xe_earth Else Xef = If(TextBoxXef.Text = CStr(System.Math.Round(Xef, 6)), XefOriginal, CDbl(TextBoxXef.Text))
         End If
         ' For presets the earth fault loop is taken equal to the phase-neutral loop.
         Dim isisef_ As Boolean = (ComboBox4.SelectedIndex <= 2)
