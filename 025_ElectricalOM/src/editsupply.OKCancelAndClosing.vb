@@ -575,6 +575,11 @@ Partial Public Class editsupply
                 If r = Windows.Forms.DialogResult.Yes Then
                     interClose = True
                     OK_Button_Click(Nothing, Nothing)
+                    If okcancelClicked = False Then
+                        ' Nothing was saved, so the dialog stays open.
+                        interClose = False
+                        e.Cancel = True
+                    End If
                     Exit Sub
                 ElseIf r = Windows.Forms.DialogResult.OK Or r = Windows.Forms.DialogResult.No Then
                     Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
