@@ -159,8 +159,8 @@ Partial Public Class editsupply
         'VOLTS
         Dim vvv As Double
 
-        vvv = Convert.ToDouble(NumericUpDown3.Value)
-        If supply.type = 3 Then vvv = Convert.ToDouble(NumericUpDownTransformerV.Value)
+        vvv = Convert.ToDouble(supply.VoltsPhase)
+        If supply.type = 3 Then vvv = Convert.ToDouble(getVolts(supply, 3, False))
 
 
         ProtectiveDeviceSelectorControlEAC.Init(new_main, supply.type, supply._TransformerDC, vvv, supply.EACProtectionDevicePoles, _
