@@ -210,7 +210,7 @@ Partial Public Class editsupply
                 Return False
             End If
 
-            If (pfl_one_phase <= 0 OrElse pfl_three_phase <= 0 OrElse pfl_earthFault <= 0) Then
+            If (pfl_one_phase <= 0 OrElse pfl_three_phase <= 0 OrElse pfl_earthFault <= 0 OrElse pfl_one_phase > 1 OrElse pfl_three_phase > 1 OrElse pfl_earthFault > 1) Then
                 MessageBox.Show("Please make sure the pf values are correct [0.001 - 1]!", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return False
             End If
