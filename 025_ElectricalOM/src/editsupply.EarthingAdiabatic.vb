@@ -243,7 +243,9 @@ Partial Public Class editsupply
             End If
             If sender Is TextBoxZp And flag1 = 0 Then
                 flag1 = 1
-                TextBoxIsc3ph.Text = (myRound(getVoltsForImax() / (1000.0 * Zp), 6))
+                If Zp > 0 Then
+                    TextBoxIsc3ph.Text = (myRound(getVoltsForImax() / (1000.0 * Zp), 6))
+                End If
                 flag1 = 0
                 Dim v As Double
                 If RadioButtonSimplified.Checked AndAlso ComboBox4.SelectedIndex = 3 AndAlso Double.TryParse(TextBoxIsc3ph.Text, v) Then
@@ -270,7 +272,9 @@ Partial Public Class editsupply
             End If
             If sender Is TextBoxZpn And flag1 = 0 Then
                 flag1 = 1
-                TextBoxIsc1ph.Text = (myRound(getVoltsForImaxLN() / (1000.0 * Zpn), 6))
+                If Zpn > 0 Then
+                    TextBoxIsc1ph.Text = (myRound(getVoltsForImaxLN() / (1000.0 * Zpn), 6))
+                End If
 
                 flag1 = 0
                 Dim v As Double
@@ -296,7 +300,9 @@ Partial Public Class editsupply
                 End If
                 If sender Is TextBoxZe And flag2 = 0 Then
                     flag2 = 1
-                    TextBoxIef.Text = (myRound(getVoltsForImaxLN() / (1000.0 * Ze), 6))
+                    If Ze > 0 Then
+                        TextBoxIef.Text = (myRound(getVoltsForImaxLN() / (1000.0 * Ze), 6))
+                    End If
                     flag2 = 0
                     If RadioButtonSimplified.Checked AndAlso ComboBox4.SelectedIndex = 3 Then
                         ButtonPfCalc_Click(Nothing, Nothing)
