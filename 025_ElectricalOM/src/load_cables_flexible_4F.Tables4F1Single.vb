@@ -52,7 +52,7 @@ Partial Module load_cables_flexible_4F
         AddVd(TABLES, TABLE_NAME_A, TABLE_NAME_B, s, I, 0.25, 0.19)
         AddVd(TABLES, TABLE_NAME_A, TABLE_NAME_B, s, I, 0.195, 0.185)
         AddVd(TABLES, TABLE_NAME_A, TABLE_NAME_B, s, I, 0.155, 0.18)
-        AddVd(TABLES, TABLE_NAME_A, TABLE_NAME_B, s, I, 0.12, 0.75)
+        AddVd(TABLES, TABLE_NAME_A, TABLE_NAME_B, s, I, 0.12, 0.175)
         AddVd(TABLES, TABLE_NAME_A, TABLE_NAME_B, s, I, 0.099, 0.17)
         AddVd(TABLES, TABLE_NAME_A, TABLE_NAME_B, s, I, 0.079, 0.17)
 
