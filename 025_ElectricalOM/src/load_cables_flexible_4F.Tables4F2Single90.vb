@@ -54,7 +54,7 @@ Partial Module load_cables_flexible_4F
         AddVd(TABLES, sheet, sheetOHM, material, counter, 0.27, 0.19)  'size 185
         AddVd(TABLES, sheet, sheetOHM, material, counter, 0.21, 0.185)  'size 240
         AddVd(TABLES, sheet, sheetOHM, material, counter, 0.173, 0.18)  'size 300
-        AddVd(TABLES, sheet, sheetOHM, material, counter, 0.132, 0.75)  'size 400
+        AddVd(TABLES, sheet, sheetOHM, material, counter, 0.132, 0.175)  'size 400
         AddVd(TABLES, sheet, sheetOHM, material, counter, 0.107, 0.17)  'size 500
         AddVd(TABLES, sheet, sheetOHM, material, counter, 0.085, 0.17)  'size 630
         ' The second group starts at size 4 rather than 35, so its lists have 17 entries where the
@@ -134,7 +134,7 @@ Partial Module load_cables_flexible_4F
         thsh2.Add(300, 0.167)
         thsh2.Add(400, 0.127)
         thsh2.Add(500, 0.1)
-        thsh2.Add(630, 0.74)
+        thsh2.Add(630, 0.074)
 
 
         Return 0
