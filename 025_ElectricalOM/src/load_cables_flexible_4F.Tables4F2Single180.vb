@@ -62,7 +62,7 @@ Partial Module load_cables_flexible_4F
         AddVdOther(TABLES, k1, k2, fex, tb, 0.27, 0.19, 1.2)
         AddVdOther(TABLES, k1, k2, fex, tb, 0.21, 0.185, 1.2)
         AddVdOther(TABLES, k1, k2, fex, tb, 0.173, 0.18, 1.2)
-        AddVdOther(TABLES, k1, k2, fex, tb, 0.132, 0.75, 1.2)
+        AddVdOther(TABLES, k1, k2, fex, tb, 0.132, 0.175, 1.2)
         AddVdOther(TABLES, k1, k2, fex, tb, 0.107, 0.17, 1.2)
         AddVdOther(TABLES, k1, k2, fex, tb, 0.085, 0.17, 1.2)
 
