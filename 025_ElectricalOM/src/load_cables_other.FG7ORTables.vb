@@ -44,7 +44,7 @@ Partial Module load_cables_other
         AddIt(TABLES, aa, bb, cc, i, 49)
         AddIt(TABLES, aa, bb, cc, i, 63)
         AddIt(TABLES, aa, bb, cc, i, 86)
-        AddIt(TABLES, aa, bb, cc, i, 100)
+        AddIt(TABLES, aa, bb, cc, i, 115)
         AddIt(TABLES, aa, bb, cc, i, 149)
         AddIt(TABLES, aa, bb, cc, i, 185)
         AddIt(TABLES, aa, bb, cc, i, 225)
