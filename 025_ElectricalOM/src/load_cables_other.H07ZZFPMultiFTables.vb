@@ -66,7 +66,7 @@ Partial Module load_cables_other
         AddVdOther(TABLES, key_H07ZZ_F_P_M_F_A, key_H07ZZ_F_P_M_F_B, row_key, row_index, 1.35, 0.155, 1)
         AddVdOther(TABLES, key_H07ZZ_F_P_M_F_A, key_H07ZZ_F_P_M_F_B, row_key, row_index, 0.99, 0.155, 1)
         AddVdOther(TABLES, key_H07ZZ_F_P_M_F_A, key_H07ZZ_F_P_M_F_B, row_key, row_index, 0.67, 0.15, 1)
-        AddVdOther(TABLES, key_H07ZZ_F_P_M_F_A, key_H07ZZ_F_P_M_F_B, row_key, row_index, 0.4, 0.145, 1)
+        AddVdOther(TABLES, key_H07ZZ_F_P_M_F_A, key_H07ZZ_F_P_M_F_B, row_key, row_index, 0.5, 0.15, 1)
 
         ' Compared with "1/1/1", this row adds 120 and 150. That makes two more entries in each of
         ' the three lists.
@@ -152,7 +152,7 @@ Partial Module load_cables_other
         AddVdOther(TABLES, key_H07ZZ_F_P_M_F_A, key_H07ZZ_F_P_M_F_B, row_key, row_index, 1.35, 0.155, 1)
         AddVdOther(TABLES, key_H07ZZ_F_P_M_F_A, key_H07ZZ_F_P_M_F_B, row_key, row_index, 0.99, 0.155, 1)
         AddVdOther(TABLES, key_H07ZZ_F_P_M_F_A, key_H07ZZ_F_P_M_F_B, row_key, row_index, 0.67, 0.15, 1)
-        AddVdOther(TABLES, key_H07ZZ_F_P_M_F_A, key_H07ZZ_F_P_M_F_B, row_key, row_index, 0.4, 0.145, 1)
+        AddVdOther(TABLES, key_H07ZZ_F_P_M_F_A, key_H07ZZ_F_P_M_F_B, row_key, row_index, 0.5, 0.15, 1)
 
         ' The AddVdOther values repeat those of "1/2/3", while the ratings are lower, for example
         ' 197 against 298 at 95.
