@@ -58,7 +58,7 @@ Partial Module load_cables_other
         load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 1.35, 0.155, 1)
         load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.99, 0.155, 1)
         load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.67, 0.15, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.4, 0.145, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.5, 0.15, 1)
 
         ' This arrangement goes up to 120 and 150, but the DC table below has no keys for those
         ' sections.
