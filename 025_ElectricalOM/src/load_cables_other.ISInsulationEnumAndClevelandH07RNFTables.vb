@@ -69,7 +69,7 @@ Partial Module load_cables_other
         AddVd(TABLES, Tablename_A, Tablename_B, mainkey, i, 0.27, 0.19)
         AddVd(TABLES, Tablename_A, Tablename_B, mainkey, i, 0.21, 0.185)
         AddVd(TABLES, Tablename_A, Tablename_B, mainkey, i, 0.173, 0.18)
-        AddVd(TABLES, Tablename_A, Tablename_B, mainkey, i, 0.132, 0.75)
+        AddVd(TABLES, Tablename_A, Tablename_B, mainkey, i, 0.132, 0.175)
         AddVd(TABLES, Tablename_A, Tablename_B, mainkey, i, 0.107, 0.17)
         AddVd(TABLES, Tablename_A, Tablename_B, mainkey, i, 0.085, 0.17)
 
@@ -146,7 +146,7 @@ Partial Module load_cables_other
         TES.Add(300, 0.167)
         TES.Add(400, 0.127)
         TES.Add(500, 0.1)
-        TES.Add(630, 0.74)
+        TES.Add(630, 0.074)
 
 
         Return 0
