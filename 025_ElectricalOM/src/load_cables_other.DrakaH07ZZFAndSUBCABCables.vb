@@ -467,7 +467,7 @@ Partial Module load_cables_other
         cable = New Hashtable
         cables.Add(cables.Count, cable)
         cable.Add("description", "H07 Heavy Duty Multicore EPR Flexible Cable (Fixed Installation)")
-        cable.Add("description_en", "H07 Heavy Duty Multicore EPR Flexible Cabled (Fixed Installation)")
+        cable.Add("description_en", "H07 Heavy Duty Multicore EPR Flexible Cable (Fixed Installation)")
         cable.Add("description_new", "H07 Heavy Duty Multicore EPR Flexible Cable (Fixed Installation)")
         cable.Add("description_new_en", "H07 Heavy Duty Multicore EPR Flexible Cable (Fixed Installation)")
         cable.Add("short_description", "H07HeavyDuty/M/Cu")
