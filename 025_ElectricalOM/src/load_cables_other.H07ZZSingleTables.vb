@@ -80,7 +80,7 @@ Module load_cables_other
         load_data_tables17.AddVd(TABLES, typeVal, typeValDC, typeCond, rowIndex, 0.27, 0.19)
         load_data_tables17.AddVd(TABLES, typeVal, typeValDC, typeCond, rowIndex, 0.21, 0.185)
         load_data_tables17.AddVd(TABLES, typeVal, typeValDC, typeCond, rowIndex, 0.173, 0.18)
-        load_data_tables17.AddVd(TABLES, typeVal, typeValDC, typeCond, rowIndex, 0.132, 0.75)
+        load_data_tables17.AddVd(TABLES, typeVal, typeValDC, typeCond, rowIndex, 0.132, 0.175)
         load_data_tables17.AddVd(TABLES, typeVal, typeValDC, typeCond, rowIndex, 0.107, 0.17)
         load_data_tables17.AddVd(TABLES, typeVal, typeValDC, typeCond, rowIndex, 0.085, 0.17)
         ' The second arrangement repeats the same twenty sizes because it owns a separate
@@ -161,9 +161,9 @@ Module load_cables_other
         TABLES.Add("H07ZZ_S_B_DC", DataDC)
         ' The keys are the same twenty sizes as Doubles, one entry per size. Dictionary.Add throws
         ' on a repeated size.
-        DataDC.Add(1, 5.014)
-        DataDC.Add(1.5, 3.488)
-        DataDC.Add(2.5, 2.071)
+        DataDC.Add(1, 50.14)
+        DataDC.Add(1.5, 34.88)
+        DataDC.Add(2.5, 20.71)
         DataDC.Add(4, 13.2)
         DataDC.Add(6, 8.5)
         DataDC.Add(10, 5.1)
