@@ -86,7 +86,7 @@ Partial Module load_cables_other
         AddVd(TABLES, SheetA, SheetB, key, rw, 0.27, 0.19)
         AddVd(TABLES, SheetA, SheetB, key, rw, 0.21, 0.185)
         AddVd(TABLES, SheetA, SheetB, key, rw, 0.173, 0.18)
-        AddVd(TABLES, SheetA, SheetB, key, rw, 0.132, 0.75)
+        AddVd(TABLES, SheetA, SheetB, key, rw, 0.132, 0.175)
 
         AddVd(TABLES, SheetA, SheetB, key, rw, 0.107, 0.17)
         AddVd(TABLES, SheetA, SheetB, key, rw, 0.085, 0.17)
