@@ -182,7 +182,7 @@ Partial Module load_cables_other
         'Γενικά στοιχεία
         cable.Add("description", "TUFF Sheath XLPE Insulated non-armoured")
         cable.Add("description_en", "TUFF Sheath XLPE Insulated non-armoured")
-        cable.Add("description_new", "TTUFF Sheath XLPE Insulated non-armoured")
+        cable.Add("description_new", "TUFF Sheath XLPE Insulated non-armoured")
         cable.Add("description_new_en", "TUFF Sheath XLPE Insulated non-armoured")
         cable.Add("short_description", "TUFF/M/Cu")
         cable.Add("element", "Cu")          'material of conductor = υλικό αγωγού
