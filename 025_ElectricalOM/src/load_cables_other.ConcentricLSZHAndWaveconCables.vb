@@ -151,8 +151,8 @@ Module load_cables_other
         ' armourSections1coreN, while the multicore one uses armourSections3core and
         ' armourSections3coreN. A reader must look up the name present on each entry.
         tbl_values.Add("armourSections2core", New Hashtable)
-        tbl_values!armourSections2core.add(4, 4.0)
-        tbl_values!armourSections2core.add(16, 14.5)
+        tbl_values!armourSections2core.add(4.0, 4.0)
+        tbl_values!armourSections2core.add(16.0, 14.5)
         tbl_values!armourSections2core.add(25.0, 14.5)
         tbl_values!armourSections2core.add(35.0, 20.76)
         tbl_values.Add("k_CPC_ARMOUR", 143)
