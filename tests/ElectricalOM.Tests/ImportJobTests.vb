@@ -99,6 +99,41 @@ Public Class ImportJobTests
     End Sub
 
 
+    ' Import, Fast Test, of a board whose installation's certificate conditions give only a fault
+    ' current (no device standard or rating, no measured external loop impedance): the supply is
+    ' still made, with the fault current as imax1, and the external earth loop left at its default.
+    <Fact>
+    Public Sub FastTestConditionsWithOnlyAFaultCurrentMakeTheSupply()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim file = NewFile(".zip")
+                Using zip = IO.Compression.ZipFile.Open(file, IO.Compression.ZipArchiveMode.Create)
+                    Using w As New IO.StreamWriter(zip.CreateEntry("job.xml").Open())
+                        w.Write(<Export>
+                                    <Client><ClientID>C1</ClientID><CompanyName>Test Client</CompanyName></Client>
+                                    <ClientInstallations><ClientInstallationID>I1</ClientInstallationID><ClientID>C1</ClientID><InstallationName>House</InstallationName><CertificateDetailID>D1</CertificateDetailID></ClientInstallations>
+                                    <ElectricalCondition><CertificateDetailID>D1</CertificateDetailID><FaultCurrent>16</FaultCurrent></ElectricalCondition>
+                                    <Boards><BoardID>B1</BoardID><ClientInstallationID>I1</ClientInstallationID><BoardName>DB1</BoardName><IsMain>true</IsMain><Phases>1</Phases></Boards>
+                                </Export>.ToString())
+                    End Using
+                End Using
+                texts.AddRange(Answering(Of Form)(Sub() Invoke(window, "FastTestToolStripMenuItem_Click", Member(window, "FastTestToolStripMenuItem"), EventArgs.Empty), Nothing))
+                Dim ft = CType(Member(window, "activeFt"), Form)
+                texts.AddRange(Answer(Sub() Invoke(ft, "Button1_Click_1", Member(ft, "Button1"), EventArgs.Empty), Function(f) ChooseFile(f, file)))
+                Dim tree = CType(Member(ft, "TreeView1"), TreeView)
+                tree.SelectedNode = tree.Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "Boards").Nodes(0)
+                texts.AddRange(Answer(Sub() Invoke(ft, "ToolStripButtonInsertDBSchematic_Click", Member(ft, "ToolStripButtonInsertDBSchematic"), EventArgs.Empty)))
+
+                Dim sup = Assert.IsType(Of supply)(Assert.Single(project.TreeView1.Nodes.Cast(Of TreeNode)()))
+                Assert.Equal(16.0, sup.imax1)
+                Assert.NotEqual(16.0, sup.Re_earth)
+            End Sub)
+    End Sub
+
     ' Export, MobileEOM, All of a project, then Import, MobileEOM of that file with a new empty
     ' project active: the new project is filled from the file with the supply, the board and its
     ' two circuits, by their names, phases, kinds and sizes (read in the program's culture); the
