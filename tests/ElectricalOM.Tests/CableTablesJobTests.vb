@@ -188,4 +188,16 @@ Public Class CableTablesJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Grouping and burial factors as the circuit editor takes them: one multi-core single-phase
+    ''' cable of method 118 reads the grouping table's first column (0.86 at 95 mm²), and a cable of
+    ''' buried method 23 laid 3.5 m deep is derated as at 3 m (0.89), not left at 1.
+    ''' </summary>
+    <Fact>
+    Public Sub SingleGroupAndDeepBuriedCableTakeTheirFactors()
+        Dim functions = ProgramType("Functions")
+        Assert.Equal(0.86, CDbl(Invoke(functions, "getCg118119120", 95.0, 118, 1, 1, 1, False)))
+        Assert.Equal(0.89, CDbl(Invoke(functions, "getCc1", 23, 3.5, 1, 95.0, "BS")))
+    End Sub
+
 End Class
