@@ -193,6 +193,8 @@ Public Class ValidationsForm
                         If dc.Visible Then
                             If dr.Cells(dc.Index).Value IsNot Nothing Then
                                 AddTextExcel(dr.Cells(dc.Index).Value.ToString, False, row.CreateCell())
+                            Else
+                                AddTextExcel("", False, row.CreateCell())
                             End If
                         End If
                     Next
