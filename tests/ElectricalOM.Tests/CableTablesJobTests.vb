@@ -200,4 +200,11 @@ Public Class CableTablesJobTests
         Assert.Equal(0.89, CDbl(Invoke(functions, "getCc1", 23, 3.5, 1, 95.0, "BS")))
     End Sub
 
+    ''' <summary>A thermoplastic cable's trunking factor grows with its size: 120 mm² takes more room than 95 mm².</summary>
+    <Fact>
+    Public Sub TrunkingFactorGrowsWithTheCableSize()
+        Dim functions = ProgramType("Functions")
+        Assert.True(CDbl(Invoke(functions, "getCableFactorForTranking", 120.0, 70.0)) > CDbl(Invoke(functions, "getCableFactorForTranking", 95.0, 70.0)))
+    End Sub
+
 End Class
