@@ -44,6 +44,10 @@ Partial Public Class MaterialCost
                     DataGridMisc.Rows(k).Cells(j).Value = tempVal(j)
                 Next
 
+                Dim rowTag As Object = row.Tag
+                row.Tag = DataGridMisc.Rows(k).Tag
+                DataGridMisc.Rows(k).Tag = rowTag
+
                 ' Runs after the swap so it sees the new grid order.
                 RearrangeXmlMiscNodes()
 
