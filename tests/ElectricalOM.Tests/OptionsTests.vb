@@ -164,4 +164,23 @@ Public Class OptionsTests
             End Sub)
     End Sub
 
+    ''' <summary>A material costs file that fails to load is left as it is, not replaced by an empty list.</summary>
+    <Fact>
+    Public Sub MaterialCostFileThatFailsToLoadIsKept()
+        Ui.Run(
+            Sub()
+                Dim file = Functions.DataDirectory() & "MaterialCosts.eld"
+                Dim kept = If(IO.File.Exists(file), IO.File.ReadAllBytes(file), Nothing)
+                IO.File.WriteAllText(file, "<MaterialCosts><MaterialCost name=""Mine""")
+                Try
+                    Using f As New Global.ElectricalOM.MaterialCost
+                        Assert.ThrowsAny(Of Exception)(Sub() f.Init())
+                    End Using
+                    Assert.Equal("<MaterialCosts><MaterialCost name=""Mine""", IO.File.ReadAllText(file))
+                Finally
+                    If kept Is Nothing Then IO.File.Delete(file) Else IO.File.WriteAllBytes(file, kept)
+                End Try
+            End Sub)
+    End Sub
+
 End Class
