@@ -239,6 +239,24 @@ Public Class DetailsTests
             End Sub)
     End Sub
 
+    ''' <summary>Minimum conductor sizes whose entries carry no phase are merged in a second time without failing.</summary>
+    <Fact>
+    Public Sub MinimumConductorSizesWithoutPhaseAreMergedAgain()
+        Dim file = IO.Path.Combine(Functions.DataDirectory(), "MinCableSizes.dat")
+        Dim cache = GetType(Global.ElectricalOM.MinCableSizes).Assembly.GetType("ElectricalOM.Functions").GetField("MinCableSizesXML")
+        Dim cached = cache.GetValue(Nothing)
+        IO.File.Delete(file)
+        Try
+            Dim imported = XElement.Parse("<MinCableSizes><MinCableSize id=""25"" PhCu=""4""/></MinCableSizes>")
+            Invoke(GetType(Global.ElectricalOM.MinCableSizes), "ImportIntoFile", imported, False)
+            Invoke(GetType(Global.ElectricalOM.MinCableSizes), "ImportIntoFile", imported, False)
+            Assert.Single(XElement.Load(file).Elements("MinCableSize"))
+        Finally
+            IO.File.Delete(file)
+            cache.SetValue(Nothing, cached)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' A larger conductor applied from the minimum sizes dialog is recalculated with: its R1 and
     ''' tabulated current are those of its cable's tables for the new size, and the circuit's
