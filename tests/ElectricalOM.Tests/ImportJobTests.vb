@@ -201,4 +201,19 @@ Public Class ImportJobTests
         Return True
     End Function
 
+    ''' <summary>A board of a MobileEOM file that has no circuits is kept among the file's boards, so the sync does not remove it.</summary>
+    <Fact>
+    Public Sub MobileEOMBoardWithoutCircuitsIsKeyedAsABoard()
+        Ui.Run(
+            Sub()
+                Dim board As New System.Windows.Forms.TreeNode With {.Tag = XElement.Parse("<DB ID=""1""/>")}
+                board.Nodes.Add(New System.Windows.Forms.TreeNode With {.Tag = XElement.Parse("<DB ID=""2""/>")})
+                Dim keys As New List(Of String)
+                Using f As New Global.ElectricalOM.MobileEOMImport
+                    f.GetAllMobileEOMKeys(board, keys)
+                End Using
+                Assert.Equal({"DB_1", "DB_2"}, keys)
+            End Sub)
+    End Sub
+
 End Class
