@@ -64,6 +64,7 @@ Partial Class RaMeshControl
         'nudArea
         '
         Me.nudArea.DecimalPlaces = 3
+        Me.nudArea.Maximum = Decimal.MaxValue
         Me.nudArea.Increment = New Decimal(New Integer() {1, 0, 0, 65536})
         Me.nudArea.Location = New System.Drawing.Point(195, 30)
         Me.nudArea.Minimum = New Decimal(New Integer() {1, 0, 0, 196608})
@@ -76,6 +77,7 @@ Partial Class RaMeshControl
         'nudLength
         '
         Me.nudLength.DecimalPlaces = 3
+        Me.nudLength.Maximum = Decimal.MaxValue
         Me.nudLength.Increment = New Decimal(New Integer() {5, 0, 0, 65536})
         Me.nudLength.Location = New System.Drawing.Point(195, 65)
         Me.nudLength.Minimum = New Decimal(New Integer() {1, 0, 0, 196608})

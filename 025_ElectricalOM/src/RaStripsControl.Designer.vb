@@ -184,6 +184,7 @@ Partial Class RaStripsControl
         ' nudLength
         ' 
         nudLength.DecimalPlaces = 3
+        nudLength.Maximum = Decimal.MaxValue
         nudLength.Increment = New System.Decimal(New Integer() {1, 0, 0, 65536})
         nudLength.Location = New System.Drawing.Point(157, 90)
         nudLength.Minimum = New System.Decimal(New Integer() {1, 0, 0, 196608})
