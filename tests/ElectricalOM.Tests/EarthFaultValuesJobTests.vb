@@ -246,4 +246,18 @@ Public Class EarthFaultValuesJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A hollow square holds 4(n−1) rods: twelve rods give a resistance, ten give none (0, which the
+    ''' earth resistance dialog refuses to add) rather than the twelve rods' resistance.
+    ''' </summary>
+    <Fact>
+    Public Sub HollowSquareOfTenRodsGivesNoResistance()
+        Dim er As New EarthResistance(EarthResistance.EarthResistanceMethod.Rods) With {
+            .SoilResistivity = 100, .RodLength = 3, .RodDiameter = 0.016, .RodsSpacing = 3, .RodsNumber = 12,
+            .RodsArrangement = EarthResistance.RodClusterArrangement.FourRodsSquare}
+        Assert.InRange(CDbl(Invoke(ProgramType("RaCalculationFunctions"), "CalculateRtRods2", er)), 0.1, 100)
+        er.RodsNumber = 10
+        Assert.Equal(0.0, CDbl(Invoke(ProgramType("RaCalculationFunctions"), "CalculateRtRods2", er)))
+    End Sub
+
 End Class
