@@ -260,4 +260,18 @@ Public Class EarthFaultValuesJobTests
         Assert.Equal(0.0, CDbl(Invoke(ProgramType("RaCalculationFunctions"), "CalculateRtRods2", er)))
     End Sub
 
+    ''' <summary>A saved strips record loaded into the strips editor keeps its depth and width.</summary>
+    <Fact>
+    Public Sub StripsEditorLoadKeepsTheRecordsValues()
+        Ui.Run(
+            Sub()
+                Dim er As New EarthResistance(EarthResistance.EarthResistanceMethod.StripsRoundConductor) With {
+                    .StripConductorType = EarthResistance.ConductorType.Strip, .StripsArrangement = EarthResistance.StripsArrangementType.StraightSingle,
+                    .StripsRunsNumber = 1, .StripLength = 42, .StripsDepth = 0.8, .StripWidth = 0.03, .StripsRunsSpacing = 1}
+                Dim editor = Activator.CreateInstance(ProgramType("RaStripsControl"), New EarthResistance(EarthResistance.EarthResistanceMethod.StripsRoundConductor))
+                Invoke(editor, "LoadData", er)
+                Assert.Equal({42.0, 0.8, 0.03}, {er.StripLength, er.StripsDepth, er.StripWidth})
+            End Sub)
+    End Sub
+
 End Class
