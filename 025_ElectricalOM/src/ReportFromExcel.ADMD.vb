@@ -157,6 +157,7 @@ Partial Public Class ReportFromExcel
             '------------------ Set the Front cover
             Dim eomFrontCoverTemplate = eomFrontCover
             Dim eomFrontCoverSpreadSheet As DevExpress.XtraSpreadsheet.SpreadsheetControl = Nothing
+            Try
             Dim eomRange As CellRange
             If eomFrontCover IsNot Nothing Then
                 eomRange = eomFrontCover.GetUsedRange()
@@ -285,8 +286,10 @@ Partial Public Class ReportFromExcel
             If eomFrontCover Is Nothing Then
                 SpreadsheetControl1.Document.Worksheets.Insert(0, "Front cover")
                 SpreadsheetControl1.Document.Worksheets(0).CopyFrom(eomFrontCoverTemplate)
-                eomFrontCoverSpreadSheet.Dispose()
             End If
+            Finally
+                If eomFrontCoverSpreadSheet IsNot Nothing Then eomFrontCoverSpreadSheet.Dispose()
+            End Try
 
             If SpreadsheetControl1.Document.Worksheets.Count > 0 Then
                 SpreadsheetControl1.Document.Worksheets.ActiveWorksheet = SpreadsheetControl1.Document.Worksheets(0)
