@@ -313,6 +313,7 @@ Partial Public Class ReportFromExcel
             'Prepare the cover
             Dim cover_temp As Worksheet = Cover
             Dim REMOVE_AT_FINAL As SpreadsheetControl = Nothing
+            Try
             Dim subdatasheetRange As CellRange
             If Not cover_temp Is Nothing Then
                 subdatasheetRange = cover_temp.GetUsedRange()
@@ -422,8 +423,10 @@ Partial Public Class ReportFromExcel
             If Cover Is Nothing Then
                 mspsc_main.Document.Worksheets.Insert(0, "Front cover")
                 mspsc_main.Document.Worksheets(0).CopyFrom(cover_temp)
-                REMOVE_AT_FINAL.Dispose()
             End If
+            Finally
+                If REMOVE_AT_FINAL IsNot Nothing Then REMOVE_AT_FINAL.Dispose()
+            End Try
         End If
 
         ' This guards Worksheets(0) in case no sheet is left after the removals.
