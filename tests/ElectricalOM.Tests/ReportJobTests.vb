@@ -165,4 +165,24 @@ Public Class ReportJobTests
             End Sub)
     End Sub
 
+    ''' <summary>Equipment type loads: the main board, listed before any sub-board, keeps its name; only the whole-installation entry is "General".</summary>
+    <Fact>
+    Public Sub LoadTypesNameOnlyTheWholeInstallationGeneral()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim board = CType(net.SinglePhase.Parent, db)
+                net.Project.TreeView1.SelectedNode = board
+                Click(net.Project, "TPNToolStripMenuItem_Click", "TPNToolStripMenuItem", texts)
+                net.Project.TreeView1.SelectedNode = board.Nodes.Cast(Of Object)().OfType(Of db)().Single()
+                Click(net.Project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
+                texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                Dim data = CType(Invoke(ProgramType("ReportDataSetFunctions"), "GetLoadTypesReportDataset", net.Project), DataSet)
+                Dim names = data.Tables("LoadTypeDB").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("DB"))).ToList()
+                Assert.Single(names.Where(Function(n) n = "General"))
+                Assert.Contains(board.Description, names)
+            End Sub)
+    End Sub
+
 End Class
