@@ -185,4 +185,18 @@ Public Class ReportJobTests
             End Sub)
     End Sub
 
+    ''' <summary>Analytical calculations: a circuit with no device rating (Inn 0) still has its row, with no device description.</summary>
+    <Fact>
+    Public Sub AnalyticalCalculationsKeepACircuitWithoutDeviceRating()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                net.SinglePhase.Inn = 0
+                Dim data = CType(Invoke(ProgramType("ReportDataSetFunctions"), "getAnalyticalCalculationsReportDataSet", net.Project, CType(net.SinglePhase.Parent, db), Nothing), DataSet)
+                Dim row = data.Tables("ELEMENT").Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("element_name")) = net.SinglePhase.Name)
+                Assert.Equal("", CStr(row("PD_description")))
+            End Sub)
+    End Sub
+
 End Class
