@@ -122,9 +122,9 @@ Partial Module ReportDataSetFunctions
         dbrow.description = db.Description
 
 
-        If db.ParentForSchedules.Name.StartsWith("Supply") Then
+        If Not db.ParentForSchedules Is Nothing AndAlso db.ParentForSchedules.Name.StartsWith("Supply") Then
             dbrow.supply_from = db.ParentForSchedules.Text
-        ElseIf db.ParentForSchedules.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.SUB_DISTRIBUTION_BOARD Then
+        ElseIf Not db.ParentForSchedules Is Nothing AndAlso db.ParentForSchedules.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.SUB_DISTRIBUTION_BOARD Then
             dbrow.supply_from = CType(db.ParentForSchedules(), db).Description
         End If
         Dim supplyFrom As String
