@@ -180,9 +180,9 @@ Partial Module ReportDataSetFunctions
         End If
         If db.DC Then f4.color = "DC"
 
-        If db.ParentForSchedules.Name.StartsWith("Supply") Then
+        If Not db.ParentForSchedules Is Nothing AndAlso db.ParentForSchedules.Name.StartsWith("Supply") Then
             f4.supply_from = db.ParentForSchedules.Text
-        ElseIf db.ParentForSchedules.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Distribution_board Then
+        ElseIf Not db.ParentForSchedules Is Nothing AndAlso db.ParentForSchedules.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Distribution_board Then
             f4.supply_from = CType(db.ParentForSchedules, ElectricalOMCommon.db).Description
         End If
 
