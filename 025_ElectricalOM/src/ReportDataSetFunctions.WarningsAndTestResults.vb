@@ -124,9 +124,9 @@ Partial Module ReportDataSetFunctions
 
         row_db.description = db.Description
 
-        If db.ParentForSchedules.Name.StartsWith("Supply") Then
+        If Not db.ParentForSchedules Is Nothing AndAlso db.ParentForSchedules.Name.StartsWith("Supply") Then
             row_db.supply_from = db.ParentForSchedules.Text
-        ElseIf db.ParentForSchedules.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.MCB Then
+        ElseIf Not db.ParentForSchedules Is Nothing AndAlso db.ParentForSchedules.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.MCB Then
             row_db.supply_from = DirectCast(db.ParentForSchedules, db).Description
         End If
         ' A split-phase source, when found, replaces the supply set just above.
