@@ -226,9 +226,9 @@ Partial Public Class supply
             Dim x As Double = Xe_earth
             Dim fi = Math.Acos(pf)
             ' Voltage drop in volts from the supply's earth-loop R and X. The first term is the
-            ' in-phase drop; the second is a small quadrature correction scaled by 0.005. pf must
+            ' in-phase drop; the second is a small quadrature correction over twice the phase voltage. pf must
             ' lie between -1 and 1, otherwise Math.Acos returns NaN and so does the result.
-            Dim Vd As Double = I * (r * pf + x * Math.Sin(fi)) + 0.005 * (I * x * pf - I * r * Math.Sin(fi)) ^ 2
+            Dim Vd As Double = I * (r * pf + x * Math.Sin(fi)) + (I * x * pf - I * r * Math.Sin(fi)) ^ 2 / (2 * V1Phase)
             ' The result is a percentage of the phase voltage, even for a three-phase supply.
             Return 100 * Vd / V1Phase
         End If
