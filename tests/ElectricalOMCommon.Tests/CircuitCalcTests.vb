@@ -137,6 +137,16 @@ Public Class CircuitCalcTests
     End Sub
 
     <Fact>
+    Public Sub FullLoadRegulationDividesItsQuadratureTermByTwiceThePhaseVoltage()
+        ' 23 kVA on a 230 V single-phase supply is 100 A; at pf 1 through 0.01 Ω / 0.02 Ω the drop is
+        ' 100 × 0.01 = 1 V plus (100 × 0.02)² / (2 × 230 V).
+        Dim s As New supply With {.VoltageRegulationSetting = supply.EnumVoltageRegulationSetting.FullLoad,
+            .VoltsPhase = 230, .TransformerKVA = 23, .Re_earth = 0.01, .Xe_earth = 0.02}
+
+        Assert.Equal(100 * (1 + 4 / 460) / 230, s.CalcVoltageRegulation(), 9)
+    End Sub
+
+    <Fact>
     Public Sub ACopiedBatterySetupKeepsItsDischargeVoltage()
         ' A supply copy takes its battery setup through Clone.
         Dim battery As New supply.BateryIsc With {.Cells = 55, .DischargeVolts = 110}
