@@ -258,6 +258,32 @@ Public Class ModuleJobTests
             End Sub)
     End Sub
 
+    ''' <summary>A sync takes the board's spare load the Revit browser exports as a percentage: 20 gives 20 %.</summary>
+    <Fact>
+    Public Sub RevitSyncTakesTheBoardsSpareLoadGivenAsAPercentage()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                texts.AddRange(Answering(Of Form)(Sub() Registered.InsertSupply(project), Nothing))
+                SetMember(project, "RevitAddInEnabled", True)
+                GlobalData.RevitEnabled = True
+                Try
+                    Dim link = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-revit-" & Guid.NewGuid().ToString("N"))).FullName
+                    project.ProjectData.Revit_LinkPath = link
+                    Dim export As New XElement(RevitExport)
+                    export.SetAttributeValue("mc", "true") : export.SetAttributeValue("mc_stage", "0") : export.SetAttributeValue("mc_Board_sp", "20")
+                    export.Save(IO.Path.Combine(link, "rvt_eom.xml"))
+                    texts.AddRange(Confirming(Sub() Invoke(project, "SyncToolStripMenuItem_Click", Member(project, "SyncToolStripMenuItem"), EventArgs.Empty)))
+                    Assert.Contains("Message: Successful Sync", texts)
+                    Assert.Equal(20.0, Assert.Single(project.MultiThreadDbs.ToList()).SpareLoadPercentage, 6)
+                Finally
+                    GlobalData.RevitEnabled = False
+                End Try
+            End Sub)
+    End Sub
+
     ''' <summary>
     ''' The Libraries menu's element types editor: a type renamed there and saved goes to the circuit
     ''' types file, and the project's circuits of that type take the new name (as the circuit
