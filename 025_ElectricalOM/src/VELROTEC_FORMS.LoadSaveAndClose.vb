@@ -78,7 +78,7 @@ Partial Public Class VELROTEC_FORMS
     End Sub
 
     Private Sub VELROTEC_FORMS_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' This is reset before any prompt, so it runs even when Cancel keeps the form open.
+        ' This is reset before any prompt; Cancel, which keeps the form open, switches it off again.
         ElectricalOMCommon.Functions.DisableAutoSave = False
         ' Once OK or Cancel has been clicked, the close goes ahead without asking about changes.
         If okcancelClicked Then Return
@@ -100,6 +100,7 @@ Partial Public Class VELROTEC_FORMS
                 Me.DialogResult = DialogResult.Cancel
             ElseIf vx = DialogResult.Cancel Then
                 e.Cancel = True
+                ElectricalOMCommon.Functions.DisableAutoSave = True
             End If
         Else
             DynamicPanels.Clear()
