@@ -151,7 +151,7 @@ Partial Public Class VELROTEC_FORMS
         countElementAndCalcPower(OriginalSupply.Nodes(0), 10, 1, calcTYPE, True)
         If elementsCalced > 0 And Panel_5.Visible Then
             ThermansiTextBox = getCurrentTextBox(ThermansiTextBox, " Κουζίνα με ρευματοδότη:" & OthersCalc)
-            ThermansiTextBox.Text = " Κουζίνα με ρευματοδότη:" & OthersCalc
+            ThermansiTextBox.Text &= " Κουζίνα με ρευματοδότη:" & OthersCalc
         End If
 
         'TAXERMO 1PH
@@ -187,7 +187,7 @@ Partial Public Class VELROTEC_FORMS
         countElementAndCalcPower(OriginalSupply.Nodes(0), 14, 1, calcTYPE, True)
         If elementsCalced > 0 And Panel_5.Visible Then
             ThermansiTextBox = getCurrentTextBox(ThermansiTextBox, " Θερμοσυσσωρευτής(1Ph):" & OthersCalc)
-            ThermansiTextBox.Text = " Θερμοσυσσωρευτής(1Ph):" & OthersCalc
+            ThermansiTextBox.Text &= " Θερμοσυσσωρευτής(1Ph):" & OthersCalc
         End If
 
         'HLIAKOS LOUTIRAS 1PH
