@@ -360,7 +360,7 @@ Partial Public Class VELROTEC_FORMS_17
                     If type = 3 Then
                         If (useless > field_num) AndAlso (node.Index > 0) AndAlso (node.Index < selectedDB.Nodes.Count - 1) Then
                             field_num = ExtraPageFieldNum
-                            useless = 0
+                            useless = 3
 
                             nextPageInt += 1
                         End If
@@ -424,7 +424,7 @@ Partial Public Class VELROTEC_FORMS_17
                     ' list, not with the node's position in the list.
                     If (useless > field_num) AndAlso (node.Index > 0) AndAlso (node.Index < Me.MainsInFirstPage.Count - 1) Then
                         field_num = ExtraPageFieldNum
-                        useless = 0
+                        useless = 3
 
                         nextPage += 1
                     End If
