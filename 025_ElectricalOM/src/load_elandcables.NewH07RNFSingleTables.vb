@@ -64,7 +64,7 @@ Partial Module load_elandcables
         AddVd(TABLES, CableTableName, CableTableNameDC, m, scount, 0.27, 0.19)
         AddVd(TABLES, CableTableName, CableTableNameDC, m, scount, 0.21, 0.185)
         AddVd(TABLES, CableTableName, CableTableNameDC, m, scount, 0.173, 0.18)
-        AddVd(TABLES, CableTableName, CableTableNameDC, m, scount, 0.132, 0.75)
+        AddVd(TABLES, CableTableName, CableTableNameDC, m, scount, 0.132, 0.175)
         AddVd(TABLES, CableTableName, CableTableNameDC, m, scount, 0.107, 0.17)
         AddVd(TABLES, CableTableName, CableTableNameDC, m, scount, 0.085, 0.17)
         'with this cable the max allowable size for Ik'' is 90 KA
@@ -281,7 +281,7 @@ Partial Module load_elandcables
         KatoDC_1_4F.Add(300, 0.167)
         KatoDC_1_4F.Add(400, 0.127)
         KatoDC_1_4F.Add(500, 0.1)
-        KatoDC_1_4F.Add(630, 0.74)
+        KatoDC_1_4F.Add(630, 0.074)
 
 
         ' The value returned is fixed and reports nothing about what was loaded. Failures show up

@@ -76,7 +76,7 @@ Partial Module load_elandcables
         AddVd(TABLES, table_name_A, table_name, cable_type, cc, 0.27, 0.19)
         AddVd(TABLES, table_name_A, table_name, cable_type, cc, 0.21, 0.185)
         AddVd(TABLES, table_name_A, table_name, cable_type, cc, 0.173, 0.18)
-        AddVd(TABLES, table_name_A, table_name, cable_type, cc, 0.132, 0.75)
+        AddVd(TABLES, table_name_A, table_name, cable_type, cc, 0.132, 0.175)
         AddVd(TABLES, table_name_A, table_name, cable_type, cc, 0.107, 0.17)
         AddVd(TABLES, table_name_A, table_name, cable_type, cc, 0.085, 0.17)
 
@@ -355,7 +355,7 @@ Partial Module load_elandcables
         temp_dict.Add(300, 0.167)
         temp_dict.Add(400, 0.127)
         temp_dict.Add(500, 0.1)
-        temp_dict.Add(630, 0.74)
+        temp_dict.Add(630, 0.074)
 
         ' Always returns 0; any failure surfaces as an exception, not as a return value.
         Return 0
