@@ -52,7 +52,7 @@ Module load_data_imperial_cable
         "G7_8", "G7_9",
         "H8_8", "H8_9", "H8_16", "H8_17", "H8_10", "H8_11",
         "I9_8", "I9_9",
-        "K11_14", "K11_15", "K11_35", "K11_34", "K11_37", "K11_38", "K11_40", "K11_41",
+        "K11_14", "K11_15", "K11_34", "K11_35", "K11_37", "K11_38", "K11_40", "K11_41",
         "M13_8", "M13_9", "L117_1", "L117_2", "L118_1", "L118_2", "L119_1", "L119_2", "L120_1", "L120_2"})
 
         ' These entries are matched to methods by position, as are those of methods_table1ph. Each
