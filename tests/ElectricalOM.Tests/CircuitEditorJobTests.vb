@@ -192,6 +192,27 @@ Public Class CircuitEditorJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Three-phase method K11_35 chosen in the editor on a BS5308 circuit: Apply gives the circuit
+    ''' the cable's three-phase table, the methods_table entry paired with K11_35.
+    ''' </summary>
+    <Fact>
+    Public Sub ThreePhaseMethodChosenInTheEditorTakesTheThreePhaseTable()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Network(texts)
+                Dim circuit = net.ThreePhase
+                circuit.cable_code = "BS5308/M/Cu"
+                texts.AddRange(Edit(net, circuit))
+                Dim editor = net.Project.FinalCircuitEditor1
+                editor.ComboBox2.SelectedIndex = editor.MethodCodes.IndexOf("K11_35")
+                texts.AddRange(Answering(Of Form)(Sub() editor.Button1.PerformClick(), Nothing))
+                Assert.Equal("K11_35", circuit.MethodCode)
+                Assert.Equal("1/2/3", circuit.install_method_code)
+            End Sub)
+    End Sub
+
     ''' <summary>Right after Apply in the board editor, the supply's Edit item opens its dialog.</summary>
     <Fact>
     Public Sub SupplyEditOpensAfterABoardEdit()
