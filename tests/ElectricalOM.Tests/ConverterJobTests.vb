@@ -301,4 +301,22 @@ Public Class ConverterJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The optimiser of a PV string with two modules in series: the modules' open-circuit
+    ''' voltages add, so 40 V modules on a 60 V optimiser input (30 V each) mark the limit red.
+    ''' </summary>
+    <Fact>
+    Public Sub OptimiserMarksTheVoltageOfModulesInSeries()
+        Ui.Run(
+            Sub()
+                Dim pv As New Global.ElectricalOM.PVStringEditor
+                SetMember(pv, "underInit", True)
+                Ctl(Of TextBox)(pv, "TextBoxVoc_STC").Text = "40"
+                Dim editor As New Global.ElectricalOM.OptimiserEditor
+                Dim opt As New db.InverterProperties.Optimiser With {.OptVocIn = 60, .NoModSeries = 2, .NoModParallel = 1}
+                editor.SetValues(opt, False, pv, 2)
+                Assert.Equal(System.Drawing.Color.Red, Ctl(Of TextBox)(editor, "TextBoxOptVocIn").BackColor)
+            End Sub)
+    End Sub
+
 End Class
