@@ -17,7 +17,7 @@ Public NotInheritable Class SharpZipHelpers
 
         ' A unique temp name means a failed write never touches zipPath; the target is replaced
         ' only after the archive is fully written.
-        Dim tmp As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".zip")
+        Dim tmp As String = Path.Combine(Path.GetDirectoryName(Path.GetFullPath(zipPath)), Guid.NewGuid().ToString("N") & ".zip")
 
         Dim writerOptions As New WriterOptions(CompressionType.Deflate) With {.LeaveStreamOpen = False, .CompressionLevel = 1}
 
@@ -61,8 +61,8 @@ Public NotInheritable Class SharpZipHelpers
             End Using
         End Using
 
-        ' File.Move throws if the target exists, so the old archive is deleted first.
-        If File.Exists(zipPath) Then File.Delete(zipPath)
-        File.Move(tmp, zipPath)
+        ' The temporary file lies beside the target, so File.Replace swaps it in by a rename on
+        ' the same volume, and a failed move leaves the old archive.
+        If File.Exists(zipPath) Then File.Replace(tmp, zipPath, Nothing) Else File.Move(tmp, zipPath)
     End Sub
 End Class
