@@ -591,6 +591,7 @@ Partial Public Class ReportFromExcel
             Dim lcvr_ws As Worksheet = ws_cover
             Dim lcvcrange As CellRange = Nothing
             Dim lctrlxprt As SpreadsheetControl = Nothing
+            Try
             If Not ws_cover Is Nothing Then
                 lcvcrange = ws_cover.GetUsedRange
             Else
@@ -686,11 +687,13 @@ Partial Public Class ReportFromExcel
 
             If ws_cover Is Nothing Then
                 ' The cover becomes the first sheet. The separate control is disposed only after
-                ' its sheet has been copied.
+                ' its sheet has been copied, or when filling it fails.
                 SpreadsheetControl.Document.Worksheets.Insert(0, "Front cover")
                 SpreadsheetControl.Document.Worksheets(0).CopyFrom(lcvr_ws)
-                lctrlxprt.Dispose()
             End If
+            Finally
+                If lctrlxprt IsNot Nothing Then lctrlxprt.Dispose()
+            End Try
 
         End If
 
