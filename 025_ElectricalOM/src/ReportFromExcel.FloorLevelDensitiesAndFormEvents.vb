@@ -353,21 +353,24 @@ Partial Public Class ReportFromExcel
                 ' when no file was loaded.
                 ElectricalOMCommon.Functions.SetCulture(False)
                 SpreadsheetControl1.BeginUpdate()
-                SpreadsheetControl1.LoadDocument(ForceFile)
-                If ExcelTemplateType = EnumExcelTemplateType.HL_EQUIPMENT_TAG Then
-                    FillReportEQT()
-                ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_LOADDENSITY_FLD Then
-                    FillReportFLD()
-                ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_LOADDESNITY_DETAILS Then
-                    FillReportLoadDensities()
-                ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_ADMD Then
-                    FillReportADMD()
-                ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_CBL_SCHEDULES Then
-                    FillReportCBLSchedules(_main, Me, SpreadsheetControl1, allCables, ExcelTemplateType, False)
-                Else
-                    FillReport(_main, Me, SpreadsheetControl1, DBs, ExcelTemplateType, False)
-                End If
-                SpreadsheetControl1.EndUpdate()
+                Try
+                    SpreadsheetControl1.LoadDocument(ForceFile)
+                    If ExcelTemplateType = EnumExcelTemplateType.HL_EQUIPMENT_TAG Then
+                        FillReportEQT()
+                    ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_LOADDENSITY_FLD Then
+                        FillReportFLD()
+                    ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_LOADDESNITY_DETAILS Then
+                        FillReportLoadDensities()
+                    ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_ADMD Then
+                        FillReportADMD()
+                    ElseIf ExcelTemplateType = EnumExcelTemplateType.HL_CBL_SCHEDULES Then
+                        FillReportCBLSchedules(_main, Me, SpreadsheetControl1, allCables, ExcelTemplateType, False)
+                    Else
+                        FillReport(_main, Me, SpreadsheetControl1, DBs, ExcelTemplateType, False)
+                    End If
+                Finally
+                    SpreadsheetControl1.EndUpdate()
+                End Try
             End If
         End If
         Cursor = Cursors.Default
