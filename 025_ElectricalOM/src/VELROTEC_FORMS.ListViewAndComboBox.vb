@@ -283,7 +283,7 @@ Partial Public Class VELROTEC_FORMS
                                 If page = 3 Then
                                     If PanelValue > 21 Then
                                         cSpare += 21 - (PanelValue - 3)
-                                        PanelValue = 0
+                                        PanelValue = 3
                                     End If
                                 End If
                             End If
@@ -326,7 +326,7 @@ Partial Public Class VELROTEC_FORMS
                                 If page = 3 Then
                                     If PanelValue > 21 Then
                                         cSpare += 21 - (PanelValue - 3)
-                                        PanelValue = 0
+                                        PanelValue = 3
                                     End If
                                 End If
                             End If
@@ -394,7 +394,7 @@ Partial Public Class VELROTEC_FORMS
                                 If page = 3 Then
                                     If PanelValue > 24 Then
                                         cSpare += 24 - (PanelValue - 3)
-                                        PanelValue = 0
+                                        PanelValue = 3
                                     End If
                                 End If
                             End If
@@ -428,7 +428,7 @@ Partial Public Class VELROTEC_FORMS
                                 If page = 3 Then
                                     If PanelValue > 24 Then
                                         cSpare += 24 - (PanelValue - 3)
-                                        PanelValue = 0
+                                        PanelValue = 3
                                     End If
                                 End If
                             End If
@@ -502,12 +502,11 @@ Partial Public Class VELROTEC_FORMS
                                     PanelValue += page
                                 End If
                                 If page = 3 Then
-                                    ' Unlike the 21- and 24-slot counts, the fill is not reset
-                                    ' here. The check below does it. Example: with 8 of 9 filled,
-                                    ' PanelValue becomes 11, the padding is 1, and then the fill
-                                    ' resets to 0.
+                                    ' Example: with 8 of 9 filled, PanelValue becomes 11, the padding is 1,
+                                    ' and the moved circuit's 3 slots start the next page's fill.
                                     If PanelValue > 9 Then
                                         cSpare += 9 - (PanelValue - 3)
+                                        PanelValue = 3
                                     End If
                                 End If
                             End If
@@ -541,6 +540,7 @@ Partial Public Class VELROTEC_FORMS
                                 If CType(node, element).type = 3 Then
                                     If PanelValue > 9 Then
                                         cSpare += 9 - (PanelValue - 3)
+                                        PanelValue = 3
                                     End If
                                 End If
                             End If
