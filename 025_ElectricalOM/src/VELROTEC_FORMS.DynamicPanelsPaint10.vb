@@ -439,7 +439,9 @@ Partial Public Class VELROTEC_FORMS
             under_paint = False
             ' The panel gets the finished bitmap in one assignment after all drawing is done.
             ' If an exception is thrown earlier, the panel keeps its previous image.
+            Dim oldImage As Image = sel_pan.BackgroundImage
             sel_pan.BackgroundImage = im_temp
+            If oldImage IsNot Nothing AndAlso oldImage IsNot Panel_99999.BackgroundImage Then oldImage.Dispose()
         Catch ex As Exception
             ' Errors are written to the log only. Nothing is shown to the user.
             ElectricalOMCommon.Functions.WriteToErrorLogPlanDesign(ex.Message, ex.StackTrace)
