@@ -158,6 +158,46 @@ Public Class ImportExportTests
             End Sub)
     End Sub
 
+    ' Export, Tysoft EasyCert: a circuit on an RCBO and no separate RCD takes its RCD fields from the RCBO.
+    <Fact>
+    Public Sub TysoftExportTakesAnRcbosRcdFieldsFromTheRcbo()
+        Ui.Run(
+            Sub()
+                Dim net = BuildNetwork(New List(Of String))
+                Dim rcbo = GlobalData.DeviceFamilyDic.Keys.Select(Function(k) ProjectData.getDeviceIn(k)).First(Function(d) d.DeviceFamelyType.ToString() = "RCBO" AndAlso d.IDn_RCD(Nothing) > 0 AndAlso d.Rating <> net.SinglePhase.DeviceInRCD.Rating)
+                net.SinglePhase.use_rcd = False
+                net.SinglePhase.PDSCID = rcbo.Id
+                Dim certificate = CType(Invoke(ProgramType("TySoftExport"), "TySoftExportSupply", net.Supply), XDocument)
+                Dim row = certificate.Root.Element("TESTRESULTS").Elements().Single(Function(r) r.Element("CIRCUITDESCRIPTION").Value = net.SinglePhase.Description)
+                Assert.Equal(rcbo.Rating.ToString(), row.Element("RCDRATING").Value)
+                Assert.Equal(rcbo.DeviceFamelyParent.Compliance, row.Element("RCDBSEN").Value)
+            End Sub)
+    End Sub
+
+    ' Import, Tysoft EasyCert project: a board whose first row is an unused L3 row is still listed.
+    <Fact>
+    Public Sub TysoftProjectWithAnUnusedL3RowFirstListsItsBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim window = CType(net.Project.MdiParent, Global.ElectricalOM.mainform)
+                Dim certificate = CType(Invoke(ProgramType("TySoftExport"), "TySoftExportSupply", net.Supply), XDocument)
+                Dim unused = New XElement(certificate.Root.Element("TESTRESULTS").Elements().First(Function(r) r.Element("CIRCUITDESCRIPTION").Value <> "Spare"))
+                unused.SetElementValue("CIRCUITNUMBER", "1L3")
+                unused.SetElementValue("CIRCUITDESCRIPTION", "Unused")
+                certificate.Root.Element("TESTRESULTS").AddFirst(unused)
+                Dim file = NewFile("project.zip")
+                Using zip = IO.Compression.ZipFile.Open(file, IO.Compression.ZipArchiveMode.Create), stream = zip.CreateEntry("certificate.easycert").Open()
+                    certificate.Save(stream)
+                End Using
+                texts.AddRange(Answer(Click(window, "TysoftEasyCertProjectToolStripMenuItem"), Function(f) ChooseFile(f, file)))
+                Assert.False(Failed(texts), String.Join(vbLf, texts))
+                Dim listed = Assert.IsType(Of db)(Assert.Single(CType(Member(Member(window, "TysoftImport"), "TreeView1"), TreeView).Nodes.Cast(Of TreeNode)()))
+                Assert.Equal(CType(net.Supply.Nodes(0), db).Description, listed.Description)
+            End Sub)
+    End Sub
+
     ' Export, Electra Form: the active supply's board and its circuits as JSON.
     <Fact>
     Public Sub ElectraFormExportWritesTheBoardAsJson()
