@@ -178,7 +178,7 @@ Partial Module load_cables_other
         TABLES.Item(name1).item(version).add(1000)
         index = 0
         AddIt(TABLES, name1, name2, version, index, 205) '50
-        AddIt(TABLES, name1, name2, version, index, 350) '70
+        AddIt(TABLES, name1, name2, version, index, 250) '70
         AddIt(TABLES, name1, name2, version, index, 300) '95
         AddIt(TABLES, name1, name2, version, index, 340) '120
         AddIt(TABLES, name1, name2, version, index, 375) '150
