@@ -45,7 +45,7 @@ Partial Module load_cables_other
         ' size 1 and 450 for size 300.
         load_data_tables17.AddIt(TABLES, ItemNameA, ItemNameB, ItemSection, ia, 10)
         load_data_tables17.AddIt(TABLES, ItemNameA, ItemNameB, ItemSection, ia, 16)
-        load_data_tables17.AddIt(TABLES, ItemNameA, ItemNameB, ItemSection, ia, 25)
+        load_data_tables17.AddIt(TABLES, ItemNameA, ItemNameB, ItemSection, ia, 20)
         load_data_tables17.AddIt(TABLES, ItemNameA, ItemNameB, ItemSection, ia, 29)
         load_data_tables17.AddIt(TABLES, ItemNameA, ItemNameB, ItemSection, ia, 36)
         load_data_tables17.AddIt(TABLES, ItemNameA, ItemNameB, ItemSection, ia, 51)
