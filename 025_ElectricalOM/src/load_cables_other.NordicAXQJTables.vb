@@ -193,16 +193,16 @@ Partial Module load_cables_other
         TABLES.Item(cableCodeKey_A).item(cs).add(240) 'σε mm²
         TABLES.Item(cableCodeKey_A).item(cs).add(300) 'σε mm²
         i = 0
-        ' These ratings repeat those of 1/1/1 and 1/2/3, not those of 24/1/1 or 23/2/3. For
-        ' example, 158 here at 50 mm² against 106 in 24/1/1.
-        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 158)
-        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 196)
-        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 234)
-        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 269)
-        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 300)
-        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 325)
-        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 398)
-        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 506)
+        ' These ratings repeat those of 24/1/1, not those of 1/1/1 or 1/2/3. For
+        ' example, 106 here at 50 mm² against 158 in 1/1/1.
+        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 106)
+        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 130)
+        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 154)
+        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 174)
+        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 197)
+        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 220)
+        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 253)
+        AddIt(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 286)
         i = 0
         AddVdOther(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 1.4, 0.135, 1)
         AddVdOther(TABLES, cableCodeKey_A, cableCodeKey_B, cs, i, 0.96, 0.135, 1)
