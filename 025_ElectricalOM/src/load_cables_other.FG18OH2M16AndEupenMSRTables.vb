@@ -174,7 +174,7 @@ Partial Module load_cables_other
         Dim table_dc As Dictionary(Of Double, Double) = New Dictionary(Of Double, Double)
         TABLES.Add("EUPEN_MSR-2X(C)HV_B_DC", table_dc)
 
-        table_dc.Add(1.5, (27.122))
+        table_dc.Add(1.5, (32.64))
 
         Return 0
     End Function
