@@ -216,7 +216,7 @@ Partial Module load_cables_other
         load_data_tables17.AddIt(TABLES, VFDPVC_TYPEA, VFDPVC_typeB, CABLE_CODE, I, 395)   '300
 
         I = 0
-        load_data_tables17.AddVdOther(TABLES, VFDPVC_TYPEA, VFDPVC_typeB, CABLE_CODE, I, 17.517, 0, 4)
+        load_data_tables17.AddVdOther(TABLES, VFDPVC_TYPEA, VFDPVC_typeB, CABLE_CODE, I, PV_FACTOR * 17.517, 0, 4)
         load_data_tables17.AddVdOther(TABLES, VFDPVC_TYPEA, VFDPVC_typeB, CABLE_CODE, I, PV_FACTOR * 9.666, 0, 10 / 3)
         load_data_tables17.AddVdOther(TABLES, VFDPVC_TYPEA, VFDPVC_typeB, CABLE_CODE, I, PV_FACTOR * 6.009, 0, 16 / 4.5)
         load_data_tables17.AddVdOther(TABLES, VFDPVC_TYPEA, VFDPVC_typeB, CABLE_CODE, I, PV_FACTOR * 3.976, 0, 16 / 4)
