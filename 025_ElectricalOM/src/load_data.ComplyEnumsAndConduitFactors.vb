@@ -666,7 +666,14 @@ Partial Public Module load_data
         dicConduitFactors(10.0)(4).Add(50, -1) 'No Values in Spreadsheet
         dicConduitFactors(10.0)(4).Add(63, -1) 'No Values in Spreadsheet
 
-        dicConduitFactors.Add(11.0, New List(Of Dictionary(Of Integer, Double)))
+        dicConduitFactors.Add(11.0, New List(Of Dictionary(Of Integer, Double)) From {New Dictionary(Of Integer, Double), New Dictionary(Of Integer, Double),
+                              New Dictionary(Of Integer, Double), New Dictionary(Of Integer, Double),
+                              New Dictionary(Of Integer, Double)})
+        For iRow As Integer = 0 To 4
+            For Each iSize As Integer In {16, 20, 25, 32, 38, 50, 63}
+                dicConduitFactors(11.0)(iRow).Add(iSize, -1) 'No Values in Spreadsheet
+            Next
+        Next
 
         ' The caller receives the only reference to this new dictionary. Every row here has all
         ' seven sizes, so any miss on the size key is an input outside 16, 20, 25, 32, 38, 50 and
