@@ -82,10 +82,10 @@ Partial Public Module load_data_nec_cables
                     returnCa = values(12)
                 End If
             ElseIf conductorRating = 90 Then
-                ' In this table values(15) equals values(14). An ambient temperature above 80
-                ' therefore returns the same 0.45 as one between 75 and 80.
+                ' An ambient temperature between 75 and 80 returns 0.45, and one above 80 returns
+                ' values(15) = 0.32.
                 Dim ambientTemps = {10, 15, 20, 25, 30, 35, 40, 45, 50, 55, 60, 65, 70, 75, 80}
-                Dim values = {1.26, 1.22, 1.18, 1.14, 1.1, 1.05, 1.0, 0.95, 0.89, 0.84, 0.77, 0.71, 0.63, 0.55, 0.45, 0.45}
+                Dim values = {1.26, 1.22, 1.18, 1.14, 1.1, 1.05, 1.0, 0.95, 0.89, 0.84, 0.77, 0.71, 0.63, 0.55, 0.45, 0.32}
                 If ambientTemp <= ambientTemps(0) Then
                     returnCa = values(0)
                 ElseIf ambientTemp <= ambientTemps(1) Then
