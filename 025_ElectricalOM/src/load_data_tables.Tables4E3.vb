@@ -295,7 +295,7 @@ Partial Module load_data_tables
         AddVd(TABLES, EngineeringLibraryCIGRE4E3, VoltageDropCIGRE4E3, Tablestring, k, 0.23, 0.16)
         AddVd(TABLES, EngineeringLibraryCIGRE4E3, VoltageDropCIGRE4E3, Tablestring, k, 0.18, 0.16)
         AddVd(TABLES, EngineeringLibraryCIGRE4E3, VoltageDropCIGRE4E3, Tablestring, k, 0.145, 0.155)
-        AddVd(TABLES, EngineeringLibraryCIGRE4E3, VoltageDropCIGRE4E3, Tablestring, k, 0.125, 0.13)
+        AddVd(TABLES, EngineeringLibraryCIGRE4E3, VoltageDropCIGRE4E3, Tablestring, k, 0.125, 0.15)
         AddVd(TABLES, EngineeringLibraryCIGRE4E3, VoltageDropCIGRE4E3, Tablestring, k, 0.105, 0.145)
         AddVd(TABLES, EngineeringLibraryCIGRE4E3, VoltageDropCIGRE4E3, Tablestring, k, 0.092, 0.145)
         AddVd(TABLES, EngineeringLibraryCIGRE4E3, VoltageDropCIGRE4E3, Tablestring, k, 0.086, 0.14)
