@@ -369,7 +369,7 @@ Partial Module load_data_tables17
         AddVd(TABLES, name, nameDCTable, key, index, 0.22, 0.16)
         AddVd(TABLES, name, nameDCTable, key, index, 0.175, 0.16)
         AddVd(TABLES, name, nameDCTable, key, index, 0.14, 0.155)
-        AddVd(TABLES, name, nameDCTable, key, index, 0.12, 0.13)
+        AddVd(TABLES, name, nameDCTable, key, index, 0.12, 0.153)
         AddVd(TABLES, name, nameDCTable, key, index, 0.105, 0.145)
         AddVd(TABLES, name, nameDCTable, key, index, 0.091, 0.145)
         AddVd(TABLES, name, nameDCTable, key, index, 0.082, 0.14)
