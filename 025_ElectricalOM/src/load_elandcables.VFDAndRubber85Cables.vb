@@ -101,6 +101,7 @@ Partial Module load_elandcables
         cable.Add("methods_table", New String() {"1/1/1", "1/2/3", "1/1/1", "1/2/3", "1/1/1", "1/2/3", "3/1/1", "3/2/3", "3/1/1", "3/2/3", "3/1/1", "3/2/3", "3/1/1", "3/2/3", "3/1/1", "3/2/3", "3/1/1", "3/2/3", "3/1/1", "3/2/3", "11/1/1", "11/2/3", "11/1/1", "11/2/3", "11/1/1", "11/2/3", "11/1/1", "11/2/3", "11/1/1", "11/2/3", "11/1/1", "11/2/3", "24/1/1", "24/2/3", "24/1/1", "24/2/3"})
         cable.Add("methods_table1ph", New String() {"1/1/1", "1/1/1", "1/1/1", "1/1/1", "1/1/1", "1/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "3/1/1", "11/1/1", "11/1/1", "11/1/1", "11/1/1", "11/1/1", "11/1/1", "11/1/1", "11/1/1", "11/1/1", "11/1/1", "11/1/1", "11/1/1", "24/1/1", "24/1/1", "24/1/1", "24/1/1"})
         cable.Add("3POnly", True)
+        cable.Add("vfd_cable", True)
         cable.Add("vfd_cable_armour", "Steel")
 
         cable.Add("link", "https://www.cablecalc.example/cables/eland/2xslcyry-0-6-1kv-cable.pdf")
@@ -131,13 +132,13 @@ Partial Module load_elandcables
         cable.Add("element", "Cu")
         cable.Add("core", "M")
         ' This is the only entry here where max_temperature1 and max_temperature2 differ. So k1
-        ' and k2 differ as well: 76 goes with 160 and 68 with 140.
+        ' and k2 differ as well: 115 goes with 160 and 103 with 140.
         cable.Add("max_temperature1", 160)  'for the calculation of cc phase over current ..stores initial value of max temperature
         cable.Add("max_temperature2", 140)   'for the calculation of cc phase over current.. stored the final value of increased temperature ex for cables that goes to 250 and ends up to 200
         cable.Add("min_temperature", 20)
         cable.Add("normal_temperature", 70)
-        cable.Add("k1_PhaseFault", 76) 'for adiabatic function case phase fault..for the specific temperatures and the specific insulation
-        cable.Add("k2_PhaseFault", 68) 'for adiabatic function case phase fault..for the specific temperatures and the specific insulation
+        cable.Add("k1_PhaseFault", 115) 'for adiabatic function case phase fault..for the specific temperatures and the specific insulation
+        cable.Add("k2_PhaseFault", 103) 'for adiabatic function case phase fault..for the specific temperatures and the specific insulation
         cable.Add("table", "2YSLCY")
         cable.Add("table_A", "VFD-EMC-2YSLCY_A") 'The file with he thermal currents of installation
         cable.Add("table_V", "VFD-EMC-2YSLCY_B") 'The file with the voltage drops of installation
