@@ -68,7 +68,7 @@ Partial Module load_elandcables
         idxd = 0
 
         ' Ratings are listed smallest conductor first, in the order of the size list above. The
-        ' "1/1/1" and "1/2/3" runs are identical except that "1/2/3" carries one more value, 424.
+        ' "1/1/1" and "1/2/3" runs are identical.
         ' The "3/…", "11/…" and "24/…" pairs also repeat their ratings, so check both members of a
         ' pair when correcting a figure.
         AddIt(TABLES, tt, ttt, t, idxd, 22)
@@ -84,6 +84,7 @@ Partial Module load_elandcables
         AddIt(TABLES, tt, ttt, t, idxd, 278)
         AddIt(TABLES, tt, ttt, t, idxd, 322)
         AddIt(TABLES, tt, ttt, t, idxd, 371)
+        AddIt(TABLES, tt, ttt, t, idxd, 424)
         idxd = 0
         ' Each AddVdOther call carries three figures. The second is 0 for the first six calls and
         ' non-zero from the seventh on, and the third is 1 throughout. Every "…/1/1" arrangement
@@ -188,6 +189,7 @@ Partial Module load_elandcables
         AddIt(TABLES, tt, ttt, t, idxd, 233)
         AddIt(TABLES, tt, ttt, t, idxd, 268)
         AddIt(TABLES, tt, ttt, t, idxd, 300)
+        AddIt(TABLES, tt, ttt, t, idxd, 340)
         idxd = 0
         AddVdOther(TABLES, tt, ttt, t, idxd, 31, 0, 1)
         AddVdOther(TABLES, tt, ttt, t, idxd, 19, 0, 1)
