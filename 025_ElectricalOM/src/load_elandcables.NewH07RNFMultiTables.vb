@@ -109,8 +109,8 @@ Partial Module load_elandcables
 
 
         COUNTER = 0
-        AddIt(TABLES, _ElandcableTable_M, _ElandcableTable_MU, CONVNAME, COUNTER, 26)
         AddIt(TABLES, _ElandcableTable_M, _ElandcableTable_MU, CONVNAME, COUNTER, 20)
+        AddIt(TABLES, _ElandcableTable_M, _ElandcableTable_MU, CONVNAME, COUNTER, 26)
         AddIt(TABLES, _ElandcableTable_M, _ElandcableTable_MU, CONVNAME, COUNTER, 37)
         AddIt(TABLES, _ElandcableTable_M, _ElandcableTable_MU, CONVNAME, COUNTER, 49)
         AddIt(TABLES, _ElandcableTable_M, _ElandcableTable_MU, CONVNAME, COUNTER, 66)
