@@ -174,8 +174,8 @@ Module load_vodafone_cables
 
         i = 0
         ' Voltage-drop values, in the same cross-section order as the ampacities.
+        AddVdOther(TABLES, table_name_A, table_name_B, KEY, i, 4.08, 0, 2)
         AddVdOther(TABLES, table_name_A, table_name_B, KEY, i, 2.36, 0, 2)
-        AddVdOther(TABLES, table_name_A, table_name_B, KEY, i, 1.5, 0, 2)
 
         ' Keyed by cross-section; the integer sizes widen to Double. Each value is exactly twice
         ' the AddVdOther value for the same size, e.g. 10 → 2.36 there and 4.72 here, so edit both
