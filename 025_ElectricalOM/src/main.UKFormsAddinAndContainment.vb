@@ -74,8 +74,8 @@ Partial Public Class main
             If flag_load Then
                 ' Assigning the current ID again adds no undo step.
                 If value <> _ContainmentSystemsSelectedNodeID Then
-                    _ContainmentSystemsSelectedNodeID = value
                     Me.AddUndoItem(New Tree.ProperyUndoAction(Me, NameOf(Me.ContainmentSystemsSelectedNodeID), _ContainmentSystemsSelectedNodeID))
+                    _ContainmentSystemsSelectedNodeID = value
                 End If
             End If
 
