@@ -17,11 +17,13 @@ Partial Public Class main
 
     Public Sub SetElementPropertiesFromBase64String(ByVal base64 As String, ByVal element As ElectricalOMCommon.element)
 
+        Dim _deserialization_started As Boolean = False
         Try
             Dim bytes As Byte() = Convert.FromBase64String(base64)
             _schematics_control._ptr_root._begin_deserialization()
+            _deserialization_started = True
 
-            Dim _templatedefault_file As String = ElectricalOMCommon.Directories.Dir.Templates.ToString & TreeView1.SelectedNode.Tag
+            Dim _templatedefault_file As String = ElectricalOMCommon.Directories.Dir.Templates.ToString & TreeView1.SelectedNode?.Tag
 
             Dim stream As MemoryStream = New MemoryStream(bytes)
             Dim BF As New BinaryFormatter
@@ -31,6 +33,7 @@ Partial Public Class main
             stream.Close()
 
             _schematics_control._ptr_root._finish_deserialization_internal()
+            _deserialization_started = False
             If TypeOf item Is ElectricalOMCommon.element Then
                 CType(item, ElectricalOMCommon.element).SaveTemplate = True
                 CType(item, ElectricalOMCommon.element).DevicesAvailable = True
@@ -44,7 +47,10 @@ Partial Public Class main
             End If
 
         Catch ex As Exception
-
+            If _deserialization_started Then
+                _schematics_control._ptr_root._finish_deserialization_internal()
+            End If
+            System.Diagnostics.Debug.WriteLine(ex.ToString())
         End Try
 
     End Sub
