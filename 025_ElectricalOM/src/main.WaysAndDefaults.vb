@@ -36,6 +36,7 @@ Partial Public Class main
                 new_ways = temp
                 TreeView1.Select()
                 Cursor = Cursors.Default
+                TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
                 Return False
             Else
                 If lang = "_en" Then
@@ -310,8 +311,8 @@ Partial Public Class main
         Dim preferred_series_value As Double
         Dim fuse As Boolean
         Dim Color As Color
-        ' The DialogResult is converted to Boolean, so any non-zero result enters this block.
-        If dlgedit.ShowDialog(Me) Then
+        ' Only an OK result enters this block.
+        If dlgedit.ShowDialog(Me) = DialogResult.OK Then
             sup.ArcCalcMV.cal(preferred_series_value, Color,
                               sup.ArcCalcMV.Incident_Energy(Nothing),
                               fuse)
@@ -332,19 +333,20 @@ Partial Public Class main
         Try
             Dim Current As Tree.TreeNode = TreeView1.SelectedNode
             Dim sup = ActiveSupply
-            Dim dlgedit As New editsupply With {
+            Using dlgedit As New editsupply With {
                 .new_main = Me,
                 .supply = sup
             }
-            If dlgedit.ShowDialog(Me) Then
-                updatecalcs(False)
-                If TreeView1.SelectedNode IsNot Nothing Then
-                    TreeView1.SelectedNode.EnsureVisible()
+                If dlgedit.ShowDialog(Me) = DialogResult.OK Then
+                    updatecalcs(False)
+                    If TreeView1.SelectedNode IsNot Nothing Then
+                        TreeView1.SelectedNode.EnsureVisible()
+                    End If
+                    is_save()
+                    TreeView1.SelectedNode = Nothing
+                    TreeView1.SelectedNode = Current
                 End If
-                is_save()
-                TreeView1.SelectedNode = Nothing
-                TreeView1.SelectedNode = Current
-            End If
+            End Using
         Catch ex As Exception
         End Try
     End Sub
