@@ -266,6 +266,7 @@ Partial Public Class main
             If atom IsNot Nothing Then
                 If TypeOf atom.TreeNode Is supply AndAlso node IsNot atom.TreeNode Then
                     supply1 = atom
+                    to_return = DirectCast(atom.TreeNode, supply)
                     Dim switch_board = TryCast(supply1.switch_board, SwitchBoardOM)
                     If switch_board Is Nothing Then
                         Exit For
