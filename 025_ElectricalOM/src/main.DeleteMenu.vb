@@ -223,8 +223,12 @@ Partial Public Class main
                                 End If
                             ElseIf redrawSv Then
                                 EndUndo(undono)
+                                TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
                                 __schematics_control._ptr_root.EnableRedraw(rms, True)
                                 Me.Cursor = Cursors.Default
+                                SkipCircuitEditorLoad = True
+                                FixPages()
+                                SkipCircuitEditorLoad = False
                                 Exit Sub
                             End If
                         End If
