@@ -34,7 +34,7 @@ Partial Public Class main
                 ' Font size picks the text offset and the image list by exact match. Any other
                 ' size keeps the offset at 0 and the list from an earlier drag; with no list ever
                 ' set, DrawImage throws, the outer Catch ends the handler and no drag starts.
-                If TreeView1.Font.Size = 13.3 Then
+                If TreeView1.Font.Size = 13.3F Then
                     treeview_Y_Offset = 6
                     activeImageList = ImageList6
                 ElseIf TreeView1.Font.Size = 10 Then 'Norma
@@ -63,7 +63,10 @@ Partial Public Class main
                     g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
                     g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
                     g.DrawImage(activeImageList.Images.Item(e.Item.imageindex), 0, 0)
-                    g.DrawString(_MainForm.e_dropnode.Text, TreeView1.Font, New SolidBrush(TreeView1.ForeColor), TreeView1.Indent, treeview_Y_Offset)
+                    Using textBrush As New SolidBrush(TreeView1.ForeColor)
+                        g.DrawString(_MainForm.e_dropnode.Text, TreeView1.Font, textBrush, TreeView1.Indent, treeview_Y_Offset)
+                    End Using
+                    g.Dispose()
                 ElseIf e.Item.name.startswith("Spare") Then
                     Exit Sub
                 Else
@@ -79,7 +82,10 @@ Partial Public Class main
                         g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAliasGridFit
 
                         g.DrawImage(activeImageList.Images.Item(e.Item.imageindex), 0, 0)
-                        g.DrawString(_MainForm.e_dropnode.Text, TreeView1.Font, New SolidBrush(TreeView1.ForeColor), TreeView1.Indent, treeview_Y_Offset)
+                        Using textBrush As New SolidBrush(TreeView1.ForeColor)
+                            g.DrawString(_MainForm.e_dropnode.Text, TreeView1.Font, textBrush, TreeView1.Indent, treeview_Y_Offset)
+                        End Using
+                        g.Dispose()
                     End If
                 End If
 
@@ -206,7 +212,7 @@ Partial Public Class main
 
             ' Near the top the selection climbs one sibling, or to the parent when already first,
             ' but never onto a Supply. This needs a selected node with a parent.
-            If e.Y <= tv.Top + 80 Then
+            If QPoint.Y <= 80 Then
 
                 If tv.SelectedNode.Index > 0 Then
                     tv.SelectedNode = tv.SelectedNode.Parent.Nodes(tv.SelectedNode.Index - 1)
@@ -219,12 +225,12 @@ Partial Public Class main
             End If
 
 
-            If e.X <= tv.Left + 5 Then
+            If QPoint.X <= 5 Then
                 SendMessage(tv.Handle, WM_HSCROLL, SB_LEFT, 0)
             End If
 
             ' Near the right edge the selected node is scrolled into view.
-            If e.X >= tv.Left + tv.Width - 5 Then
+            If QPoint.X >= tv.Width - 5 Then
                 If TreeView1.SelectedNode IsNot Nothing Then TreeView1.SelectedNode.EnsureVisible()
             End If
 
