@@ -14,7 +14,9 @@ Partial Public Class main
     Friend Sub TreeView1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _TreeView1.DragDrop
 
         Try
-            If _MainForm.PictureBox1.Image IsNot Nothing Then _MainForm.PictureBox1.Image.Dispose()
+            Dim _old_image As Drawing.Image = _MainForm.PictureBox1.Image
+            _MainForm.PictureBox1.Image = Nothing
+            If _old_image IsNot Nothing Then _old_image.Dispose()
         Catch ex As Exception
 
         End Try
