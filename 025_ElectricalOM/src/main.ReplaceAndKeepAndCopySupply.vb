@@ -167,7 +167,7 @@ Partial Public Class main
                     TreeView1.SelectedNode = drop_node
 
                 End If
-                PelmeRa.EOMFunctions.FixDbColors(target_node_o, False)
+                If TypeOf target_node_o Is db Then PelmeRa.EOMFunctions.FixDbColors(target_node_o, False)
 
                 target_node_circuit.EnableInstallDevices(_dynamic_disabled)
 
@@ -183,7 +183,7 @@ Partial Public Class main
                     DirectCast(target_node_circuit, LayoutOM)._RunLayout(True)
                 End If
 
-                DirectCast(target_node_o, db)._FixDBWays(False)
+                If TypeOf target_node_o Is db Then DirectCast(target_node_o, db)._FixDBWays(False)
                 EndUndo(_undo_index)
                 drop_node.ExtendedTag._undo_active = True
                 If Not TreeView1.SelectedNode Is Nothing Then
