@@ -167,7 +167,7 @@ Partial Public Class main
             Return Nothing
         End If
 
-        ' Collect the other compared elements carrying this exact Cable ID, stopping at the single
+        ' Collect the other compared elements carrying this Cable ID (ignoring case), stopping at the single
         ' extra owner that triggers the warning.
         id = id.Trim()
         Dim others As New List(Of element)
@@ -184,7 +184,7 @@ Partial Public Class main
                       If (n.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.group OrElse n.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.conductor) Then
                           Dim el = CType(n, element)
                           If el IsNot edited AndAlso Not el.HideConductor AndAlso
-                             el._CableID IsNot Nothing AndAlso el._CableID.Trim() = id AndAlso
+                             el._CableID IsNot Nothing AndAlso String.Equals(el._CableID.Trim(), id, StringComparison.OrdinalIgnoreCase) AndAlso
                              Not (el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.conductor AndAlso el.TypeElement IsNot Nothing AndAlso el.TypeElement.IsSpare) Then
                               others.Add(el)
                               ' A match also skips that node's own children.
