@@ -283,6 +283,7 @@ Partial Public Class main
                 TreeView1.EnableRedraw(b_doc, operation_id_temp)
             End If
             If _downstream_db Then
+                CType(from_node.ExtendedTag, CircuitOM).EnablePrepareForCopy(_disable_prepare_for_copy_operation_id)
                 CType(blayout, CircuitOM).EnablePrepareForCopy(_disable_prepare_for_copy_operation_id)
             End If
             Dim _to_sw_board = TryCast(blayout, SwitchBoardOM)
@@ -370,7 +371,7 @@ Partial Public Class main
 
                                                 Dim item_treenode As TreeNode = item.Tag.TreeNode
                                                 item_treenode.ImageIndex = item_source.ImageIndex
-                                                item_treenode.SelectedImageIndex = item_source.ImageIndex
+                                                item_treenode.SelectedImageIndex = item_source.SelectedImageIndex
                                                 CType(item.Tag, SwitchBoardOM)._RunLayout(True)
                                                 CType(source_supply_for_item, CircuitOM)._undo_active = _undo_value
                                                 item.Tag._undo_active = True
