@@ -25,12 +25,11 @@ Partial Public Class main
             If TreeView1.SelectedNode.TreeNodeType = vEnumTreeNodeType.vSwitchboard Then
                 If DirectCast(TreeView1.SelectedNode, db).isSwitchboard = False Then
                     For Each child As ElectricalOMCommon.Tree.TreeNode In TreeView1.SelectedNode.Nodes
-                        If child.Name.StartsWith("RCD") Then Continue For
+                        If child.Name.StartsWith("RCD") Then cnt = 0 : Continue For
                         ' This finds three free neighbouring ways starting at an L1 (Sienna)
                         ' spare. A new Sienna spare restarts the run at 1 and records its
                         ' index. Other free spares extend a run only once one has started. Any
-                        ' other node resets the run, but RCD children are skipped without
-                        ' resetting it.
+                        ' other node resets the run, and so does an RCD child.
                         If child.TreeNodeType = vEnumTreeNodeType.vSpare AndAlso TypeOf child Is spare AndAlso CType(child, spare).OccupiedBySwitchboard = False Then
                             If CType(child, element).Color = Color.Sienna Then
                                 cnt = 1
@@ -63,6 +62,16 @@ Partial Public Class main
                         MessageBox.Show("Please choose L1 phase", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
                     Else
                         MessageBox.Show("Παρακαλώ επιλέξτε L1 φάση", "Σφάλμα", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                    End If
+                    Exit Sub
+                End If
+                Dim spIndex As Integer = TreeView1.SelectedNode.Index
+                Dim spParent = TreeView1.SelectedNode.Parent
+                If spIndex + 2 >= spParent.Nodes.Count OrElse Not IsFreeSpareWay(spParent.Nodes(spIndex + 1)) OrElse Not IsFreeSpareWay(spParent.Nodes(spIndex + 2)) Then
+                    If lang = "_en" Then
+                        MessageBox.Show("No available way found" & vbNewLine & "Increase the number of ways", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                    Else
+                        MessageBox.Show("Δεν βρέθηκε ελεύθερη θέση" & vbNewLine & "Αυξήστε τις θέσεις του Πίνακα.", "Μήνυμα", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
                     End If
                     Exit Sub
                 End If
@@ -331,4 +340,8 @@ Partial Public Class main
             calcElement(elm)
         End If
     End Sub
+
+    Private Function IsFreeSpareWay(ByVal node As Object) As Boolean
+        Return TypeOf node Is spare AndAlso CType(node, spare).OccupiedBySwitchboard = False
+    End Function
 End Class
