@@ -71,6 +71,23 @@ Partial Public Class main
                     End If
                     Exit Sub
                 End If
+                Dim selSpare As TreeNode = Me.TreeView1.SelectedNode
+                Dim selInd As Integer = selSpare.Index
+                Dim freeNext As Boolean = selSpare.Parent IsNot Nothing AndAlso selInd + 2 < selSpare.Parent.Nodes.Count
+                If freeNext Then
+                    For k As Integer = 1 To 2
+                        Dim nx As ElectricalOMCommon.Tree.TreeNode = DirectCast(selSpare.Parent.Nodes(selInd + k), ElectricalOMCommon.Tree.TreeNode)
+                        If nx.TreeNodeType <> TreeNode.EnumTreeNodeType.spare OrElse Not TypeOf nx Is spare OrElse DirectCast(nx, spare).OccupiedBySwitchboard Then freeNext = False
+                    Next
+                End If
+                If Not freeNext Then
+                    If lang = "_en" Then
+                        MessageBox.Show("No available way found" + vbCrLf + "Increase the number of ways", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                    Else
+                        MessageBox.Show("Δεν βρέθηκε ελεύθερη θέση." + vbCrLf + "Αυξήστε τις θέσεις του Πίνακα.", "Μήνυμα", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                    End If
+                    Exit Sub
+                End If
             End If
         End If
         Me.Cursor = Cursors.WaitCursor
@@ -296,6 +313,8 @@ Partial Public Class main
                 ' For any other kind of selection the undo step is closed with nothing changed and
                 ' the method exits.
                 EndUndo(numcable)
+                TreeView1.ZoomToNodeAllow = Me.ToolStripButtonFollowSelection.Checked
+                _schematics_control._ptr_root.EnableRedraw(redraw, True)
                 Me.Cursor = Cursors.Default
                 Exit Sub
             End If
