@@ -82,6 +82,14 @@ Partial Public Class main
                     Exit Sub
                 End If
             Next
+            If TreeView1.SelectedNode.Nodes.Count = 0 Then
+                If lang = "_en" Then
+                    MessageBox.Show("No available way found" & vbCrLf & "Increase the number of ways", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(262144, MessageBoxOptions))
+                Else
+                    MessageBox.Show("Δεν βρέθηκε ελεύθερη θέση.", "Σφάλμα", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(262144, MessageBoxOptions))
+                End If
+                Exit Sub
+            End If
 
         End If
         Me.Cursor = Cursors.WaitCursor
@@ -412,11 +420,20 @@ Partial Public Class main
                 ' Any other selected node gets nothing. The undo group opened above is closed and
                 ' the method leaves.
                 EndUndo(undoid_spare_n_type_3_add1)
+                TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
+                _schematics_control._ptr_root.EnableRedraw(nd, True)
                 Me.Cursor = Cursors.Default
                 Exit Sub
             End If
 
             EndUndo(undoid_spare_n_type_3_add1)
+        End If
+
+        If root.Parent Is Nothing Then
+            TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
+            _schematics_control._ptr_root.EnableRedraw(nd, True)
+            Me.Cursor = Cursors.Default
+            Exit Sub
         End If
 
         ' Compacting is applied after the db is in the tree.
