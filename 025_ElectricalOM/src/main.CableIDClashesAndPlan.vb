@@ -50,6 +50,7 @@ Partial Public Class main
                            End Sub
         'parse the main trees
         For Each n As Tree.TreeNode In TreeView1.Nodes
+            CountCableIDs(n, ids)
             ' With no active supply set, no tree counts as another supply and otherSupply stays
             ' False.
             checkOtherSupply(n, _LocalActiveSupplyForCalcs IsNot Nothing AndAlso n IsNot _LocalActiveSupplyForCalcs)
@@ -71,6 +72,16 @@ Partial Public Class main
         Next
         Return False
     End Function
+    Private Shared Sub CountCableIDs(n As Tree.TreeNode, ids As Dictionary(Of String, Integer))
+        ' Counts the same elements as the duplicate map: compared groups and conductors.
+        If n.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.group OrElse n.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.conductor Then
+            Dim el = CType(n, element)
+            If HasComparedCableID(el) AndAlso ids.ContainsKey(el._CableID.Trim) Then ids(el._CableID.Trim) += 1
+        End If
+        For Each c As Tree.TreeNode In n.Nodes
+            CountCableIDs(c, ids)
+        Next
+    End Sub
     Private Shared Function UsesCableID(n As Tree.TreeNode, id1 As String, id2 As String) As Boolean
         ' Only Board and House nodes carry a compared cable ID. It is trimmed and compared
         ' case-insensitively, and whitespace-only IDs are ignored.
@@ -401,6 +412,8 @@ Partial Public Class main
                 Try
                     _plan.Open(keptFile, folder, eomFile)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
+                    Return
                 End Try
                 If _plan IsNot Nothing Then
                     _forget_kept_plan_file()
