@@ -128,9 +128,9 @@ Partial Public Class main
         If Is16thEdition() Then
             s1.VoltDropSetting = 2
         End If
-        ' Unlike the AS/NZS branch, this branch has no dc check. For a DC source it replaces the
-        ' zero reactances and unity power factors set above with these AC values.
-        If GlobalData.CoreRegulation = CType(2, ElectricalOMCommon.GlobalData.EnumCoreRegulation) Then
+        ' Like the AS/NZS branch, this branch skips a DC source, so it keeps the zero reactances
+        ' and unity power factors set above.
+        If GlobalData.CoreRegulation = CType(2, ElectricalOMCommon.GlobalData.EnumCoreRegulation) AndAlso Not dc Then
             'NA
 
             s1.Frequency = 60
