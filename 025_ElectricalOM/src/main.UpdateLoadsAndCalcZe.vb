@@ -597,7 +597,7 @@ skip_tot_dbs:
                                 IncomerSupplySC_1PH += 1 / (New Complex32(r.Re_circuit_1ph_max, r.Xe_circuit_1ph_max * effectiveF))
                                 IncomerSupplySC_MIN += 1 / (New Complex32(r.Re_circuit_min, r.Xe_circuit_min * effectiveF))
                                 IncomerSupplySC_1PH_MIN += 1 / (New Complex32(r.Re_circuit_1ph, r.Xe_circuit_1ph * effectiveF))
-                                IncomerSupplySC_Earth += 1 / (New Complex32(r.Re_earth_min, DB.Xe_earth * effectiveF))
+                                IncomerSupplySC_Earth += 1 / (New Complex32(r.Re_earth_min, r.Xe_earth * effectiveF))
                             End If
                         End If
 
@@ -986,7 +986,7 @@ lb2:
                         lc.Xe_circuit_phph_min = DB.Xe_circuit_phph_min + ((2 * X_Starting1PH_ph_ph_here + Xe_earth_from_parallel) / realParallels)
                     Else
                         lc.Re_circuit = DB.Re_circuit + ((DB.eff_R1 + bb) * 2 + Re_earth_from_parallel) / realParallels
-                        lc.Xe_circuit = DB.Xe_circuit + ((DB.eff_X1) + Xe_earth_from_parallel) / realParallels
+                        lc.Xe_circuit = DB.Xe_circuit + ((DB.eff_X1 * 2) + Xe_earth_from_parallel) / realParallels
                         ' The _min sums use hot conductors, which give the highest impedance and
                         ' so the lowest fault current. The _max sums use cold values. The
                         ' unsuffixed sums use the stored resistance unchanged.
@@ -1940,7 +1940,7 @@ lb2:
                         lc.Xe_circuit_max = y3ph.Imaginary
                         Dim yphph = 1 / DB.Y_parallel_phph_max
                         lc.Re_circuit_phph_max = yphph.Real
-                        lc.Xe_circuit_phph_max = lc.Xe_circuit_max
+                        lc.Xe_circuit_phph_max = yphph.Imaginary
                         lc.Xe_circuit_phph_min = lc.Xe_circuit_phph_max + delta_xe_phph
                         Dim ymin3ph = 1 / DB.Y_parallel_min
                         lc.Re_circuit_min = ymin3ph.Real
@@ -1951,9 +1951,9 @@ lb2:
                         lc.Re_earth_min = lc.Re_earth 'attention
 
                         If lc.TreeNodeType = TreeNode.EnumTreeNodeType.Distribution_Board Then
-                            Dim y1ph = 1 / DB.Y_parallel
-                            DirectCast(lc, db).Re_circuit_1ph_max = y3ph.Real
-                            DirectCast(lc, db).Xe_circuit_1ph_max = y3ph.Imaginary
+                            Dim y1ph = 1 / DB.Y_parallel_1PH
+                            DirectCast(lc, db).Re_circuit_1ph_max = y1ph.Real
+                            DirectCast(lc, db).Xe_circuit_1ph_max = y1ph.Imaginary
                             Dim ymin1ph = 1 / DB.Y_parallel_1PH_min
                             DirectCast(lc, db).Re_circuit_1ph = ymin1ph.Real
                             DirectCast(lc, db).Xe_circuit_1ph = ymin1ph.Imaginary
