@@ -289,7 +289,7 @@ Partial Public Class main
                     Exit Sub
                 End If
             End If
-        ElseIf db.Parent IsNot Nothing AndAlso db.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
+        ElseIf db.Parent IsNot Nothing AndAlso db.Parent.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
             Dim sp As supply = DirectCast(db.Parent, supply)
             kva += sp.getkVAForParallelLoads
         End If
