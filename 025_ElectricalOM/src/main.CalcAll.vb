@@ -30,10 +30,11 @@ Partial Public Class main
 
         Dim supply As supply = CurrSupply
         Dim fault As Boolean = False
+        Dim stp As SmartThreadPool = Nothing
         Try
             If supply.MultiThreadDbs.Count > 0 Then
                 Dim _calcElementWarnings As New List(Of Hashtable)
-                Dim stp As New SmartThreadPool()
+                stp = New SmartThreadPool()
                 ' One slot per board. Slots for inactive boards, or boards with no TreeView, stay
                 ' Nothing, which is why the merge loop checks for Nothing.
                 Dim w(supply.MultiThreadDbs.Count - 1) As IWaitableResult
@@ -108,6 +109,7 @@ Partial Public Class main
                                                     real_supply._RunningParallelSourcesNonIdentical = New List(Of supply)(CurrSupply._RunningParallelSourcesNonIdentical.ToArray)
                                                 End If
                                             End If
+                                            If w(i) IsNot Nothing Then w(i).GetWorkItemResult.GetResult()
                                             d.CloneLoadsForParallel(_d, d.ParallelDBsToCalc(_d), Options.CheckBoxEnableCurrentLimiting.Checked, Options.CheckBoxSWACPCEffect.Checked)
                                             ' The board's loads are flagged for initialisation
                                             ' again after being cloned into the parallel board.
@@ -117,10 +119,13 @@ Partial Public Class main
                                             ' next lines. The warnings it returns are not added to
                                             ' any list.
                                             CurrSupply = d.ParallelDBsToCalc(_d)
-                                            _d.error_message = ""
-                                            _d.ActiveSupply = CurrSupply
-                                            calcElement(_d)
-                                            CurrSupply = orig_supply
+                                            Try
+                                                _d.error_message = ""
+                                                _d.ActiveSupply = CurrSupply
+                                                calcElement(_d)
+                                            Finally
+                                                CurrSupply = orig_supply
+                                            End Try
                                         End If
                                     End If
                                 End If
@@ -214,6 +219,7 @@ Partial Public Class main
                                     Dim comment As String = s("comment")(i)
                                     Dim commendation As String = s("commendation")(i)
                                     Dim type As String = s("type")(i)
+                                    supply.count_total_warnings += 1
                                     If type = criticalErrorTxt Then supply.count_warnings_critical += 1
                                     Dim category As EnumWarningCategories = CType(s("category")(i), EnumWarningCategories)
 
@@ -260,6 +266,7 @@ Partial Public Class main
                 wg = Nothing
             End If
         Catch ex As Exception
+            If stp IsNot Nothing Then stp.Shutdown()
             fault = True
         End Try
 
