@@ -82,7 +82,7 @@ Partial Public Class main
 
                         sum_i_par_1ph_min += 1 / New Complex32(element.Re_circuit_1ph, element.Xe_circuit_1ph * freqMulti)
 
-                        sum_i_par_earth += 1 / New Complex32(element.Re_earth_min, db.Xe_earth * freqMulti)
+                        sum_i_par_earth += 1 / New Complex32(element.Re_earth_min, element.Xe_earth * freqMulti)
                     End If
                 Next
                 ' With no closed parallel board the sums stay zero and the board's values are left
