@@ -1419,6 +1419,8 @@ Partial Public Class main
             SkipTreeSelect = False
             ___needsRecalcedCalced = True
             ___needsRecalced = False ' resets var used to check if a re-calculation is needed
+            If Not et_supply Is Nothing Then _schematics_control._ptr_root._active_supply_node = et_supply
+            DataGridViewErrors.ResumeLayout()
             TreeView1.EndUpdate()
 
             updatecalcs()
