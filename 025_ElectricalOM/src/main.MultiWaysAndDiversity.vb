@@ -103,7 +103,8 @@ Partial Public Class main
             'if multiple sources are not permitted then remove all the spare nodes in the second levels of nodes. 
             'They will be added in the sldtree
             For Each temp_node As Tree.TreeNode In TreeView1.Nodes
-                For Each sp_node As Tree.TreeNode In temp_node.Nodes
+                For i As Integer = temp_node.Nodes.Count - 1 To 0 Step -1
+                    Dim sp_node As Tree.TreeNode = CType(temp_node.Nodes(i), Tree.TreeNode)
                     If sp_node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.SpareCircuit Then sp_node.Remove()
                 Next
             Next
