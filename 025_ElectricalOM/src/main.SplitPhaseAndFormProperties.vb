@@ -358,7 +358,7 @@ Partial Public Class main
     End Function
 
     Public Function UserL2Txt() As String
-        If Options.TextBoxL1txt.Text.Length > 0 Then
+        If Options.TextBoxL2txt.Text.Length > 0 Then
             UserL2Txt = Options.TextBoxL2txt.Text
         Else
             UserL2Txt = "L2"
@@ -366,7 +366,7 @@ Partial Public Class main
     End Function
 
     Public Function UserL3Txt() As String
-        If Options.TextBoxL1txt.Text.Length > 0 Then
+        If Options.TextBoxL3txt.Text.Length > 0 Then
             UserL3Txt = Options.TextBoxL3txt.Text
         Else
             UserL3Txt = "L3"
