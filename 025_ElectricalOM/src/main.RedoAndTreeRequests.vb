@@ -214,7 +214,6 @@ Partial Public Class main
         Me.Options.notificationForLang = False
         Me.Options.notificationForColors = False
         Me.Options.LoadSetOptions(True)
-        Me.isSave = "*"
         ' Captured before the dialog so a change of the setting can be detected. Curves are
         ' cleared only in that case.
         Dim _oldexcludetolerance As Boolean = ElectricalOMCommon.GlobalData.ExcludeTolerance
