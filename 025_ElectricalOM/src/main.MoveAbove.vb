@@ -75,6 +75,7 @@ Partial Public Class main
                             Else
                                 MessageBox.Show("Βεβαιωθήτε ότι δεν υπάρχει στοιχείο μη ενεργού switch ενδιάμεσα", "Αδύνατη ενέργεια", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
                             End If
+                            Me.flag_do_refresh_panel = True
                             Exit Sub
                         End If
 
@@ -112,7 +113,7 @@ Partial Public Class main
 
             If ln.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Circuit Then
                 Dim c As ElectricalOMCommon.db = CType(ln.TreeNode, ElectricalOMCommon.db)
-                If (c.IsInverter AndAlso c.DC) Then MessageBox.Show("Action not allowed", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions)) : Exit Sub
+                If (c.IsInverter AndAlso c.DC) Then MessageBox.Show("Action not allowed", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions)) : Me.flag_do_refresh_panel = True : Exit Sub
 
             End If
 
@@ -127,6 +128,7 @@ Partial Public Class main
                 Else
                     MessageBox.Show("Δεν μπορέι να γίνει αυτή η ενέργεια.", "Αδύνατη ενέργεια.", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
                 End If
+                Me.flag_do_refresh_panel = True
                 Exit Sub
             End If
 
