@@ -25,8 +25,8 @@ Partial Public Class main
                 If _MainForm.e_targetnode.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType._Null AndAlso _MainForm.e_targetnode.Parent Is _MainForm.e_dropnode.Parent Then
                     If Not _refused_tie_move(_MainForm.e_dropnode, _MainForm.e_targetnode) Then
                         If Not _try_section_tap_move(True) Then
-                            ' Cleared while the move runs. Only the two completion paths set it
-                            ' back to True.
+                            ' Cleared while the move runs. Every path that leaves after this point
+                            ' sets it back to True.
                             flag_do_refresh_panel = False
                             Dim t As Tree.TreeNode = _MainForm.e_dropnode.Parent
                             Dim lay As Primitives.LayoutOM = Nothing
@@ -65,6 +65,7 @@ Partial Public Class main
                                             Else
                                                 MessageBox.Show("Βεβαιωθήτε ότι δεν υπάρχει στοιχείο μη ενεργού switch ενδιάμεσα", "Αδύνατη ενέργεια", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
                                             End If
+                                            flag_do_refresh_panel = True
                                             Exit Sub
                                         ElseIf CType(d.Parent.Nodes(k), element).type = 3 And Not CType(d.Parent, ElectricalOMCommon.db).isSwitchboard Then
                                             is_switchable = True
@@ -102,6 +103,7 @@ Partial Public Class main
                                     ' DC inverter boards refuse the move, with nothing changed.
                                     If tp.IsInverter AndAlso tp.DC Then
                                         MessageBox.Show("Action not allowed", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
+                                        flag_do_refresh_panel = True
                                         Exit Sub
                                     End If
                                 End If
@@ -175,6 +177,7 @@ Partial Public Class main
                                     Else
                                         MessageBox.Show("Δεν μπορέι να γίνει αυτή η ενέργεια.", "Αδύνατη ενέργεια.", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
                                     End If
+                                    flag_do_refresh_panel = True
                                     Exit Sub
                                 End If
                             End If
