@@ -100,6 +100,9 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
 
             End If
 
+        Dim e1 As Guid = Guid.Empty
+        Dim un As Integer
+        Dim undoBegun As Boolean = False
         Try
 
             If DrawingModeEnabled Then
@@ -174,10 +177,9 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
 
             ' From here on each exit pairs EndUndo(un) with EnableRedraw(e1) and resets the
             ' cursor.
-            Dim e1 As Guid = __schematics_control._ptr_root.DisableRedraw
-            Dim un As Integer
+            e1 = __schematics_control._ptr_root.DisableRedraw
             ' Under a macro un stays 0 and no undo group is opened here.
-            If Not TreeView1.UnderMacroAction Then un = BeginUndo("Cut", True, False)
+            If Not TreeView1.UnderMacroAction Then un = BeginUndo("Cut", True, False) : undoBegun = True
             Dim selectedNodeAfterCutRef As ElectricalOMCommon.Tree.TreeNode = TreeView1.selectedNode
             ' Only the DB and supply branches set this flag. It is cleared before use so the next
             ' cut does not inherit it.
@@ -512,7 +514,11 @@ _schematics_control._ptr_root._UnderOrthogonalMove = False
             Me.is_save()
             Me.Cursor = Cursors.Default
         Catch ex As Exception
-
+            _cutting_coupled_arrangement = False
+            If undoBegun Then EndUndo(un)
+            If e1 <> Guid.Empty Then __schematics_control._ptr_root.EnableRedraw(e1, True)
+            Me.Cursor = Cursors.Default
+            MessageBox.Show(ex.Message, "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
         End Try
         ' Exit Sub inside the Try skips this line. It runs only after the full path ending at 465
         ' or after a caught exception.
