@@ -172,6 +172,7 @@ Partial Public Class main
         ' All replacements form one undo step.
         Dim undo As Integer = BeginUndo("Multi copy final circuit", True, False)
         Dim last_ As TreeNode = Nothing
+        Try
         For Each _node1 In TreeView1.SelectedNodeList
             TreeView1.RaiseStartPastingTree()
 
@@ -185,6 +186,16 @@ Partial Public Class main
             TreeView1.RaiseStopPastingTree()
 
         Next
+        Catch
+            EndUndo(undo)
+            _schematics_control._ptr_root.EnableLayout(locked)
+            _schematics_control._ptr_root.EnableRedraw(locked_r, True)
+            SkipTreeSelect = False
+            TreeView1.EndUpdate()
+            UnderMultiPaste = False
+            Cursor = Cursors.Default
+            Throw
+        End Try
         ' The removed nodes are no longer in the tree, so the multi-selection is cleared.
         TreeView1.ClearMultiSelectrs()
 
