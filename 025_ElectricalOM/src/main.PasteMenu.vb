@@ -138,6 +138,8 @@ Partial Public Class main
             Catch ex As Exception
                 MessageBox.Show("Error pasting: " & ex.Message, "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
                 Me.Cursor = Cursors.Default
+                TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
+                _finish_the_paste(id)
                 Exit Sub
             End Try
 
@@ -549,6 +551,18 @@ Partial Public Class main
                         'replace a db with the copied db
                         If Not paste_db.isSwitchboard And Not target_db.isSwitchboard Then
                             If target_db.isSplitDB And paste_db.isSplitDB Or Not target_db.isSplitDB Then
+                                If target_db.type = 1 AndAlso paste_db.type = 3 AndAlso TypeOf target_db.Parent Is db AndAlso Not DirectCast(target_db.Parent, db).isSwitchboard AndAlso (DirectCast(target_db.Parent, db).type = 1 OrElse Not target_db.Color = Drawing.Color.Sienna OrElse target_db.Index + 2 >= target_db.Parent.Nodes.Count) Then
+                                    If lang = "_en" Then
+                                        MessageBox.Show("Paste is not allowed!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                                    Else
+                                        MessageBox.Show("Αδύνατη ενέργεια!", "Σφάλμα", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                                    End If
+                                    Me.Cursor = Cursors.Default
+                                    _finish_the_paste(id)
+                                    TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
+                                    SkipTreeSelect = False
+                                    Exit Sub
+                                End If
                                 new_db = copy_db(paste_db, True, True, , True)
                                 idx = BeginUndo("Paste", True)
                                 TreeView1.RaiseStartPastingTree()
@@ -818,7 +832,9 @@ Partial Public Class main
                     If Functions._MainForm.paste(0).TreeNodeType = TreeNode.EnumTreeNodeType.supply Then
                         idx = BeginUndo("Paste", True)
                         TreeView1.RaiseStartPastingTree()
-                        TreeView1.Nodes.Insert(TreeView1.Nodes.Count - 1, copy_supply(Functions._MainForm.paste(0), True, True, , True))
+                        new_supply = copy_supply(Functions._MainForm.paste(0), True, True, , True)
+                        TreeView1.Nodes.Insert(TreeView1.Nodes.Count - 1, new_supply)
+                        selected_node_bbts = new_supply
                         ElectricalOM.ColorGroupsEditor.RefreshAllColors(Me)
                         EndUndo(idx)
                         TreeView1.RaiseStopPastingTree()
@@ -1316,7 +1332,9 @@ Partial Public Class main
                     End If
 
                 Catch ex As Exception
+                    TreeView1.RaiseStopPastingTree()
                     If Not UnderMultiPaste Then
+                        Me.Cursor = Cursors.Default
                         TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
                         MsgBox("Error:" & ex.Message)
                     End If
