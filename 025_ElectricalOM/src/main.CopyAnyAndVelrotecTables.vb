@@ -39,13 +39,13 @@ Partial Public Class main
         ' placeholder goes in first and is then replaced.
         ps.Links.Add(New DevExpress.XtraPrinting.Link)
         ps.Links(0) = link
+        ' Expanding before the document is built makes collapsed child circuits part of the preview.
+        ActiveSupply.Expand()
         ps.Links(0).CreateDocument()
         ps.PreviewFormEx.Owner = Me
         ' The preview is shown modeless, so the cursor is reset before Show rather than after it.
         Me.Cursor = Cursors.Default
         ps.PreviewFormEx.Show()
-        ' The document was already built, so expanding here does not change the preview.
-        ActiveSupply.Expand()
 
     End Sub
 
@@ -176,10 +176,9 @@ Partial Public Class main
                             ' offset becomes 2 + 1 + 3 = 6. This holds only if the lists are
                             ' inserted in the order they were added.
                             addedAt.Add(list, index)
-                            ' Later offsets are shifted by the direct child count of the split
-                            ' board. This is not the length of the merged list, which also holds
-                            ' copies from nested split boards.
-                            index += ee.Nodes.Count
+                            ' Later offsets are shifted by the length of the merged list, which
+                            ' also holds copies from nested split boards.
+                            index += list.Count
                             DyrectionLeft = Not DyrectionLeft
                             mergedDBs.Add(CType(ee, db))
                         End If
@@ -241,9 +240,9 @@ Partial Public Class main
             Return False
         Else
             Dim flag As Boolean = False
-            ' Passes if any top-level node has children, not only the active supply.
+            ' Passes only if the active supply has children.
             For Each node As TreeNode In TreeView1.Nodes
-                If node.Nodes.Count > 0 Then
+                If node Is ActiveSupply AndAlso node.Nodes.Count > 0 Then
                     flag = True
                     Exit For
                 End If
