@@ -242,6 +242,7 @@ Partial Public Class main
         If selectedDbs.Count = 0 Then
             MessageBox.Show("Δεν βρέθηκαν κυκλώματα!", "Μήνυμα", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
             Me.Cursor = Cursors.Default
+            Form.Dispose()
             Exit Sub
         Else
             ' A first board whose conductor is not hidden is listed twice at the front of the
