@@ -64,6 +64,8 @@ Partial Public Class main
             Else
                 KeepMoveOn = False
             End If
+            mOhmsWarning.Dispose()
+            If Not KeepMoveOn Then ActiveAHKFORMS_17.Dispose()
         End If
 
         If KeepMoveOn Then
@@ -357,6 +359,7 @@ Partial Public Class main
             If Allrows.Count = 0 Then
                 MessageBox.Show("Δεν βρέθηκαν κυκλώματα!", "Μήνυμα", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
                 Me.Cursor = Cursors.Default
+                ActiveAHKFORMS_17.Dispose()
                 Exit Sub
             End If
             ' A leading row whose conductor is not hidden must appear twice, at positions 0 and 1.
