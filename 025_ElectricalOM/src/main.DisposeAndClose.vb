@@ -145,7 +145,8 @@ Partial Public Class main
         Try
             If EquiomentTagLookup IsNot Nothing Then
                 EquiomentTagLookup.Close()
-                EquiomentTagLookup.Close()
+                ' Remove the reference to the closed control
+                EquiomentTagLookup = Nothing
             End If
         Catch ex As Exception
 
