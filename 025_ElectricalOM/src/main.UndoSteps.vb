@@ -367,6 +367,9 @@ Partial Public Class main
 
         RootContainer._UnderUndoRedo = False
 
+        ' Cleared before EndUndo, which returns early while a macro action is marked as running.
+        If Not TreeView1 Is Nothing Then TreeView1.UnderMacroAction = False
+
         ' Steps opened with spansEvents are left open here as well, the same as in
         ' _end_undo_step_left_open.
         If underUndoInner AndAlso Not _undo_step_spans_events Then
@@ -539,6 +542,17 @@ Partial Public Class main
                         ElseIf CType(TreeView1.SelectedNode, spare).Color = Color.Sienna Then
                             '§The selected element is an L1 Element from a post inserted device
                             _node = CType(TreeView1.SelectedNode.Parent, db)
+                            ' The two ways after the Sienna one must exist and be free spares.
+                            For _way = TreeView1.SelectedNode.Index + 1 To TreeView1.SelectedNode.Index + 2
+                                If _way >= CType(_node, TreeNode).Nodes.Count OrElse CType(CType(_node, TreeNode).Nodes(_way), TreeNode).TreeNodeType <> TreeNode.EnumTreeNodeType.spare OrElse Not TypeOf CType(_node, TreeNode).Nodes(_way) Is spare OrElse CType(CType(_node, TreeNode).Nodes(_way), spare).OccupiedBySwitchboard Then
+                                    If lang = "_en" Then
+                                        MessageBox.Show("No available way found" & vbCrLf & "Increase the number of ways", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                                    Else
+                                        MessageBox.Show("Δεν βρέθηκε ελεύθερη θέση." & vbCrLf & "Αυξήστε τις θέσεις του Πίνακα.", "Μήνυμα", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                                    End If
+                                    Exit Sub
+                                End If
+                            Next
                         Else
                             '§This shoudl never happen
                             GoTo exiting_PFC_correction
@@ -558,9 +572,9 @@ Partial Public Class main
 
                         If Not _node.isSwitchboard Then
                             Dim CSpare As Integer = 0
-                            ' Looks for a Sienna spare followed by two more free spares. Children
-                            ' named RCD are skipped without breaking the run. Any other child
-                            ' resets the count. Example: Sienna, spare, spare gives 3, and
+                            ' Looks for a Sienna spare followed by two more free spares. Any other
+                            ' child, RCD children included, resets the count, since the three ways
+                            ' are removed as a block. Example: Sienna, spare, spare gives 3, and
                             ' StartIndex is the Sienna way's index.
                             For Each Child_FreeL1 As TreeNode In TreeView1.SelectedNode.Nodes
                                 If Not Child_FreeL1.Name.StartsWith("RCD") Then
@@ -578,6 +592,8 @@ Partial Public Class main
                                     ' Stops at the first complete run of three, so the earliest
                                     ' such run wins.
                                     If CSpare = 3 Then Exit For
+                                Else
+                                    CSpare = 0
                                 End If
                             Next
 
