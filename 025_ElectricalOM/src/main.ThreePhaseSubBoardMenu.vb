@@ -82,6 +82,19 @@ Partial Public Class main
 				End If
 				Exit Sub
 			End If
+			' The two positions after the selected way must exist and be free spares.
+			Dim sel_ind As Integer = TreeView1.SelectedNode.Index
+			Dim sel_group As Tree.TreeNode = TreeView1.SelectedNode.Parent
+			For k As Integer = sel_ind + 1 To sel_ind + 2
+				If k >= sel_group.Nodes.Count OrElse Not (sel_group.Nodes(k).TreeNodeType = 3 AndAlso TypeOf sel_group.Nodes(k) Is spare AndAlso DirectCast(sel_group.Nodes(k), spare).OccupiedBySwitchboard = False) Then
+					If lang = "_en" Then
+						System.Windows.Forms.MessageBox.Show("No available way found" & vbNewLine & "Increase the number of ways", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+					Else
+						System.Windows.Forms.MessageBox.Show("Δεν βρέθηκε ελεύθερη θέση." & vbNewLine & "Αυξήστε τις θέσεις του Πίνακα.", "Μήνυμα", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+					End If
+					Exit Sub
+				End If
+			Next
 		End If
 
 		' Zoom-to-node stays off until the tree is rebuilt. It is restored from the
