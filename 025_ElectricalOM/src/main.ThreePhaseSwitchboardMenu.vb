@@ -355,6 +355,12 @@ Partial Public Class main
                     CParent.Nodes.Insert(indexConnector, InsertedelementIs)
                 Else
                     EndUndo(node)
+                    SkipExtensionForImportSpeed = False
+                    Me.TreeView1.SkipTreeSelectEvent = False
+                    If UnderAutoLCGenerator = False Then
+                        Me.TreeView1.ZoomToNodeAllow = Me.ToolStripButtonFollowSelection.Checked
+                        _schematics_control._ptr_root.EnableRedraw(domidNew, True)
+                    End If
                     Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
