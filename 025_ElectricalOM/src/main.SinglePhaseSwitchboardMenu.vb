@@ -361,17 +361,6 @@ Partial Public Class main
                 NewDB.PremisesSettings = ActiveSupply.PremisesSettings.Clone()
             End If
 
-            ' Phase follows the node colour: Sienna is L1, Black is L2, Gray is L3. Under a supply
-            ' it is always L1.
-            Select Case TreeView1.SelectedNode.TreeNodeType
-                Case TreeNode.EnumTreeNodeType.supply
-                    NewDB.phaseForSwitchBoard = "L1"
-                Case Else
-                    If NewDB.Color = Color.Sienna Then NewDB.phaseForSwitchBoard = "L1"
-                    If NewDB.Color = Color.Black Then NewDB.phaseForSwitchBoard = "L2"
-                    If NewDB.Color = Color.Gray Then NewDB.phaseForSwitchBoard = "L3"
-            End Select
-
             If TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.DistributionBoard Then
                 Dim tr As db = CType(TreeView1.SelectedNode, db)
 
@@ -471,7 +460,7 @@ Partial Public Class main
                                             NewDB.Nodes.Add(copy_any(elem, True, True))
                                         End If
                                     Next
-                                    oldParent.Expand()
+                                    NewDB.Expand()
                                 End If
                             Else
                                 oldParent.Remove()
@@ -529,7 +518,13 @@ Partial Public Class main
                     CType(oldnodeparent, TreeNode).Nodes.Insert(indexoldnodespare, NewDB)
                 Else
                     ' Any other node type closes the undo step and inserts nothing.
-                    EndUndo(undoId)
+                    If Not UnderAutoLCGenerator Then EndUndo(undoId)
+                    SkipExtensionForImportSpeed = False
+                    TreeView1.SkipTreeSelectEvent = False
+                    If Not UnderAutoLCGenerator Then
+                        TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
+                        _schematics_control._ptr_root.EnableRedraw(redrawId, True)
+                    End If
                     Cursor = Cursors.Default
                     Exit Sub
                 End If
@@ -574,6 +569,16 @@ Partial Public Class main
                     _TreeView1.UnderMacroAction = False
                 End If
             End If
+            ' Phase follows the node colour: Sienna is L1, Black is L2, Gray is L3. Under a supply
+            ' it is always L1.
+            Select Case oldNode.TreeNodeType
+                Case TreeNode.EnumTreeNodeType.supply
+                    NewDB.phaseForSwitchBoard = "L1"
+                Case Else
+                    If NewDB.Color = Color.Sienna Then NewDB.phaseForSwitchBoard = "L1"
+                    If NewDB.Color = Color.Black Then NewDB.phaseForSwitchBoard = "L2"
+                    If NewDB.Color = Color.Gray Then NewDB.phaseForSwitchBoard = "L3"
+            End Select
             SkipExtensionForImportSpeed = False
             If Not UnderAutoLCGenerator Then EndUndo(undoId)
 
