@@ -532,5 +532,6 @@ end_it:
         form.ShowDialog(Me)
         ' The back-reference is cleared once the dialog has closed.
         form._main = Nothing
+        form.Dispose()
     End Sub
 End Class
