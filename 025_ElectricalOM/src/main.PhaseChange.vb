@@ -41,6 +41,7 @@ Partial Public Class main
             updatecalcs(False)
         End If
         ee._main = Nothing
+        ee.Dispose()
     End Sub
 
 
@@ -327,7 +328,7 @@ Partial Public Class main
         setCableSymbolization(EL, False, 0, 0, -1.0)
 
         'CHANGE db ETC
-        EL.Tag.CableSymbolization()
+        If EL.Tag IsNot Nothing Then EL.Tag.CableSymbolization()
 
         ' Only the incomer features this board has turned on are redrawn to match the new
         ' phase.
