@@ -75,6 +75,7 @@ Partial Class main
                         End If
                     End If
                 End If
+            End If
 
                 ' This is checked apart from the circuit prompt, and its answer replaces the value
                 ' returned.
@@ -104,7 +105,6 @@ Partial Class main
 
                     End If
                 End If
-            End If
         End If
 
         Return DialogResult
