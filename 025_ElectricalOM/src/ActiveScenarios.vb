@@ -332,6 +332,9 @@ Public Class ActiveScenarios
     ''' Drops the references to the project objects when the dialog closes.
     ''' </summary>
     Private Sub ActiveScenarios_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
+        ' The handlers do nothing from here on: Mono's Dispose clears the grids' selection, which
+        ' raises SelectionChanged after the references below are gone.
+        underLoad = True
         main = Nothing
         Supply = Nothing
         DBs = Nothing

@@ -72,6 +72,8 @@ Partial Public Class main
             db = TreeView1.SelectedNode
         ElseIf TreeView1.SelectedNode IsNot Nothing AndAlso (TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.cable OrElse TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.breaker) Then
             db = TreeView1.SelectedNode.Parent
+        ElseIf db IsNot Nothing AndAlso TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.supply Then
+            ' The board taken from the supply above is kept.
         Else
             If lang = "_en" Then
                 MessageBox.Show("Please select a distribution circuit", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
@@ -104,6 +106,8 @@ Partial Public Class main
                         If TypeOf db.Parent Is db Then
                             db_parent = db_parent.Parent
                             db = db_parent
+                        Else
+                            Exit While
                         End If
                     End While
                 End If
@@ -278,7 +282,7 @@ Partial Public Class main
             End If
         End If
 
-        If _schematics_control._ptr_root.DrawingMode Then
+        If _schematics_control IsNot Nothing AndAlso _schematics_control._ptr_root IsNot Nothing AndAlso _schematics_control._ptr_root.DrawingMode Then
             e.Cancel = True
         End If
         ' CancelOpenMenuStrip is a one-shot flag. It is cleared here while it suppresses this
@@ -468,6 +472,7 @@ Partial Public Class main
         f.Supply = ActiveSupply
         f.main = Me
         f.ShowDialog(Me)
+        f.Dispose()
 
     End Sub
 
