@@ -243,8 +243,17 @@ Partial Public Class main
                         ' An empty page description rejects the whole edit, including size and
                         ' scaling changes.
                         If LayersComboBox.SelectedIndex >= 0 AndAlso f.TextBox1.Text.Length > 0 Then
-                            _f._custom_size_width = CInt(f.TextBoxWidth.Text)
-                            _f._custom_size_height = CInt(f.TextBoxHeight.Text)
+                            Try
+                                Dim _w As Integer = CInt(f.TextBoxWidth.Text)
+                                _f._custom_size_height = CInt(f.TextBoxHeight.Text)
+                                _f._custom_size_width = _w
+                            Catch exSize As Exception When TypeOf exSize Is InvalidCastException OrElse TypeOf exSize Is OverflowException
+                                If lang = "_en" Then
+                                    MessageBox.Show("The page width and height must be numbers!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                                Else
+                                    MessageBox.Show("Το πλάτος και το ύψος της σελίδας πρέπει να είναι αριθμοί!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                                End If
+                            End Try
                             _f._scale_title_block = f.CheckBoxScaleTitleBlock.Checked
                             Dim _swf As Integer = 0
                             ' Checked items are OR-ed into one mask. With items 0 and 2 checked,
@@ -272,15 +281,15 @@ Partial Public Class main
                                 _schematics_control.ActiveDoc.Model.Entities.AddItem(_f._frame_figure)
                                 _schematics_control._ptr_root._apply_frame_title_block_scale(_schematics_control.ActiveDoc.ActiveLayer)
                                 isSave = "*"
-                                ' Zooming after layer selection is suppressed while the label and
-                                ' paper size change, then restored.
-                                _schematics_control._ptr_root.SkipZoomAfterLayerSelected = True
-                                _schematics_control._ptr_root._set_layer_label(CType(LayersComboBox.Items(LayersComboBox.SelectedIndex), PelmeRa.LayersItem), f.TextBox1.Text, f.TextBox2.Text, f.TextBox3.Text, ref, f.TextBoxReference.Text)
-                                If bl.XProperties("Category") IsNot Nothing AndAlso f._CustomPageTypeChanged Then
-                                    ToolStripComboBoxPaperSize.SelectedItem = bl.XProperties("Category")
-                                End If
-                                _schematics_control._ptr_root.SkipZoomAfterLayerSelected = False
                             End If
+                            ' Zooming after layer selection is suppressed while the label and
+                            ' paper size change, then restored.
+                            _schematics_control._ptr_root.SkipZoomAfterLayerSelected = True
+                            _schematics_control._ptr_root._set_layer_label(CType(LayersComboBox.Items(LayersComboBox.SelectedIndex), PelmeRa.LayersItem), f.TextBox1.Text, f.TextBox2.Text, f.TextBox3.Text, ref, f.TextBoxReference.Text)
+                            If bl IsNot Nothing AndAlso bl.XProperties("Category") IsNot Nothing AndAlso f._CustomPageTypeChanged Then
+                                ToolStripComboBoxPaperSize.SelectedItem = bl.XProperties("Category")
+                            End If
+                            _schematics_control._ptr_root.SkipZoomAfterLayerSelected = False
                         Else
                             If lang = "_en" Then
                                 MessageBox.Show("The page description cannot be empty!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
