@@ -246,11 +246,14 @@ Partial Public Class main
                                         Catch ex As Exception
 
                                         End Try
-                                        _MainForm.save(True, form, False)
                                         Try
-                                            SplashScreenManager1.CloseWaitForm()
-                                        Catch ex As Exception
+                                            _MainForm.save(True, form, False)
+                                        Finally
+                                            Try
+                                                SplashScreenManager1.CloseWaitForm()
+                                            Catch ex As Exception
 
+                                            End Try
                                         End Try
                                     Catch ex As Exception
 
@@ -420,7 +423,7 @@ Partial Public Class main
     Private Sub ShowParallelOperation(selected As TreeNode, Optional connection As TreeNode = Nothing, Optional source As supply = Nothing)
         ' An active supply is required even when a switchboard is selected.
         If ActiveSupply Is Nothing = False Then
-            Dim f As New SelectParallelSources
+            Using f As New SelectParallelSources
             f.new_main = Me
             f.SelectedConnection = connection
             ' The selection is captured before the dialog opens and restored only on OK.
@@ -452,6 +455,7 @@ Partial Public Class main
             If f.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 TreeView1.SelectedNode = sel
             End If
+            End Using
         Else
             If lang = "_en" Then
                 MessageBox.Show("No active source found.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
