@@ -245,6 +245,7 @@ Partial Public Class main
             End If
 
         Catch ex As Exception
+            res = Nothing
         End Try
 
 
