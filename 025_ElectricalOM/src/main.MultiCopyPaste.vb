@@ -46,9 +46,9 @@ Partial Public Class main
         End If
         ElectricalOMCommon.Functions.DisableAutoSave = True
 
-        Me.TreeView1.RaiseStartPastingTree()
         If Me.TreeView1.SelectedNode IsNot Nothing Then
             If TypeOf (Functions._MainForm.paste(0)) Is List(Of TreeNode) Then
+                Me.TreeView1.RaiseStartPastingTree()
                 Dim paste_list As List(Of TreeNode) = CType(Functions._MainForm.paste(0), List(Of TreeNode))
                 Dim paste_copy_list As New List(Of TreeNode)
                 For Each n In paste_list
