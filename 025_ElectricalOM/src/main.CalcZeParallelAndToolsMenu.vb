@@ -528,7 +528,7 @@ Partial Public Class main
         Me.TreeView1.BeginUpdate()
         If Me._TreeView1.AllowMultiTreeSources = False Then
             For Each node As Tree.TreeNode In Me.TreeView1.Nodes
-                For Each sb As Tree.TreeNode In node.Nodes
+                For Each sb As Tree.TreeNode In node.Nodes.OfType(Of Tree.TreeNode)().ToList()
                     If sb.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Switchboard Then
                         sb.Remove()
                     End If
