@@ -255,6 +255,7 @@ jump:
                     Me.Cursor = Cursors.Default
                     UnderAutoLCGenerator = False
                 End If
+                f_sl.Dispose()
                 ' Both a confirmed and a cancelled dialog end here. The warning below is reached
                 ' only when nothing is selected or neither street lighting item is enabled.
                 Exit Sub
