@@ -407,6 +407,7 @@ Partial Public Class main
     Private Function _pageDrawingGroup(ByVal layer As vdLayer) As vdPrimaries.vdGroup
         If layer Is Nothing Then Return Nothing
         Dim root = _schematics_control._ptr_root
+        If root Is Nothing Then Return Nothing
 
         ' Resolve layer to the graph layer that shows it.
         Dim graph As vdLayer = Nothing
