@@ -189,6 +189,20 @@ Partial Public Class main
                         idx0 = _db_parent.Nodes.Count
                     End If
                 End If
+                If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare Then
+                    Dim sIdx As Integer = TreeView1.SelectedNode.Index
+                    If sIdx + 2 >= _db_parent.Nodes.Count OrElse Not IsFreeSpareForSPD(_db_parent.Nodes(sIdx + 1)) OrElse Not IsFreeSpareForSPD(_db_parent.Nodes(sIdx + 2)) Then
+                        If lang = "_en" Then
+                            MessageBox.Show("No available way found" & VbCrLf & "Increase the number of ways", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                        Else
+                            MessageBox.Show("Δεν βρέθηκε ελεύθερη θέση." & VbCrLf & "Αυξήστε τις θέσεις του Πίνακα.", "Μήνυμα", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                        End If
+                        TreeView1.ContextMenuStrip.Hide()
+                        InsertToolStripMenuItem.HideDropDown()
+                        TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
+                        Exit Sub
+                    End If
+                End If
                 ' The returned Guid must be handed back to EnableRedraw. Every early exit is
                 ' above this line, so each path that disables redraw also re-enables it.
                 Dim dwgFilter As Guid = _schematics_control._ptr_root.DisableRedraw()
@@ -271,11 +285,15 @@ Partial Public Class main
                 Else
                     If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                         If Not _db_parent.isSwitchboard Then
-                            ' idx0 is the run start found by the scan, so three removals at it
-                            ' drop that spare and the two ways after it.
-                            TreeView1.SelectedNode.Nodes.RemoveAt(idx0)
-                            TreeView1.SelectedNode.Nodes.RemoveAt(idx0)
-                            TreeView1.SelectedNode.Nodes.RemoveAt(idx0)
+                            ' idx0 is the run start found by the scan, so three removals from it,
+                            ' passing over RCD nodes, drop that spare and the two ways after it.
+                            Dim k As Integer = idx0
+                            For r As Integer = 1 To 3
+                                While TreeView1.SelectedNode.Nodes(k).Name.StartsWith("RCD")
+                                    k += 1
+                                End While
+                                TreeView1.SelectedNode.Nodes.RemoveAt(k)
+                            Next
                         End If
 
                         TreeView1.SelectedNode.Nodes.Insert(idx0, el)
@@ -430,6 +448,7 @@ Partial Public Class main
     Private Sub BTSToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTSToolStripMenuItem.Click
         Dim form2 As New BusbarsEditor
         form2.ShowDialog(Me)
+        form2.Dispose()
     End Sub
     Private Sub SyncToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SyncToolStripMenuItem.Click
         ' Confirmation comes before the path check, so cancelling never opens the folder
@@ -445,6 +464,7 @@ Partial Public Class main
         Dim form2 As New RevitOptions()
         form2._main = Me
         form2.ShowDialog(Me)
+        form2.Dispose()
     End Sub
     Private Sub ExportResultsToRevitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportResultsToRevitToolStripMenuItem.Click
         ' Export passes True, so the stored folder only has to exist.
@@ -515,5 +535,8 @@ Partial Public Class main
             MessageBox.Show("This action cannot be allowed", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
         End If
     End Sub
+    Private Function IsFreeSpareForSPD(ByVal n As TreeNode) As Boolean
+        Return n.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare AndAlso TypeOf n Is spare AndAlso Not CType(n, spare).OccupiedBySwitchboard
+    End Function
 
 End Class
