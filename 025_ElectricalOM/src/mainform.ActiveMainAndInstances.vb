@@ -214,15 +214,15 @@ Partial Public Class mainform
         End If
     End Sub
     Sub ForceAutoSave()
-        Try
-            For Each child As main In MdiChildren
-                ' The Try wraps the whole loop, so an exception from one child skips the saves of
-                ' the remaining children and is swallowed.
+        For Each child As main In MdiChildren
+            ' Each child has its own Try, so an exception from one child does not skip the saves
+            ' of the remaining children.
+            Try
                 save(True, child, False)
-            Next
-        Catch ex As Exception
-
-        End Try
+            Catch ex As Exception
+                _trace_save("ForceAutoSave failed for " & child.Text & ": " & ex.Message)
+            End Try
+        Next
 
     End Sub
     Function CheckNewMainError() As Boolean
@@ -362,9 +362,9 @@ Partial Public Class mainform
     End Sub
     Sub OpenInstance(args As String)
         OLD_VERSION_FLAG = 0
-        ' EndsWith is case-sensitive here, so ".EOM" paths are ignored. openfromout tells OpenFile
+        ' EndsWith ignores case here, so ".EOM" paths are opened too. openfromout tells OpenFile
         ' to read outopenfilename and is reset afterwards.
-        If args.EndsWith(".eom") Then
+        If args.EndsWith(".eom", StringComparison.OrdinalIgnoreCase) Then
             openfromout = 1
             outopenfilename = args
             OpenFile(Me, New System.EventArgs())
