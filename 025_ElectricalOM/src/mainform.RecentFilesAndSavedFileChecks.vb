@@ -37,7 +37,9 @@ Partial Public Class mainform
         Catch ex As Exception
             ' Any failure, including a missing key, recreates the key and clears LastDir and all
             ' recent entries instead of leaving half-written values.
+            If regKey IsNot Nothing Then regKey.Close()
             regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(Functions.regPathToMyApp & "\Settings", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
+            regKey.Close()
             regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Functions.regPathToMyApp & "\Settings", True)
 
             regKey.SetValue("LastDir", "", Microsoft.Win32.RegistryValueKind.String)
