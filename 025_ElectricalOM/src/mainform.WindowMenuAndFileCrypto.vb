@@ -247,6 +247,7 @@ Partial Public Class mainform
             MessageBox.Show("INTERNAL ERROR...")
             If objFileStreamInput IsNot Nothing Then objFileStreamInput.Close()
             If objFileStreamOutput IsNot Nothing Then objFileStreamOutput.Close()
+            Throw
         End Try
 
 
