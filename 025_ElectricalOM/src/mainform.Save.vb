@@ -111,7 +111,7 @@ Partial Public Class mainform
                 Dim oldStatusText As String = CType(main.ToolStripStatusLabel1, ToolStripItem).Text
                 If autosave = False Then
                     ' Manual saves always target a name ending in ".eom".
-                    If Not FILENAME_PATH.EndsWith(".eom") Then
+                    If Not FILENAME_PATH.EndsWith(".eom", StringComparison.OrdinalIgnoreCase) Then
                         FILENAME_PATH = FILENAME_PATH & ".eom"
                     End If
                     'creating a backup file for the current file.
@@ -218,7 +218,7 @@ Partial Public Class mainform
                     End If
 
                     '-Save Main plan
-                    Dim main_plan_doc As New MiviTro.Professional.Components.vdDocumentComponent
+                    Using main_plan_doc As New MiviTro.Professional.Components.vdDocumentComponent
                     ' In UKForms stand-alone mode no main plan is written, so vdml_main does not
                     ' exist and is not added below.
                     If Not ElectricalOMCommon.GlobalData.UKFormsStandAlone Then '''UKFORM-STANDALONE
@@ -247,8 +247,8 @@ Partial Public Class mainform
                             imgdef.EmbedImage()
                         Next
                         main_plan_doc.Document.SaveAs(vdml_main)
-                        main_plan_doc.Dispose()
                     End If
+                    End Using
 
 #Region "relatedFiles"
                     Dim realeted_files As New List(Of String)
@@ -313,7 +313,8 @@ Partial Public Class mainform
                 Catch ex As Exception
 
                 End Try
-                If Not verifySavedFile(TmpFilenameName, FILENAME_PATH) Then
+                Dim savedFileVerified As Boolean = verifySavedFile(TmpFilenameName, FILENAME_PATH)
+                If Not savedFileVerified Then
                     MessageBox.Show("The verification of the saved file has failed. Please try to save again.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
                 If Functions._MainForm.SplashScreenManager1.IsSplashFormVisible Then
@@ -322,7 +323,7 @@ Partial Public Class mainform
 
                 ' Only manual saves adopt the new path, clear isChanged and retitle the window.
                 ' After an autosave the project still counts as changed.
-                If isopen = False And autosave = False Then
+                If isopen = False And autosave = False And savedFileVerified Then
                     If Not main.UKForms Is Nothing Then
                         If main.ProjectData.Certificates.Count > 0 Then
                             main.UKForms.RegisterCertificates(main.ProjectData.ProjectID)
@@ -338,7 +339,7 @@ Partial Public Class mainform
                 ' A manual save also puts a timestamped copy of the saved file into AutoSaveDir.
                 ' Its name is built the same way as the autosave name above, so change both
                 ' together.
-                If autosave = False And isopen = False Then
+                If autosave = False And isopen = False And savedFileVerified Then
                     'Making autosave
                     Try
                         Dim autosavefilenamename As String = ""
@@ -443,10 +444,10 @@ Partial Public Class mainform
                 GetVersionAdv(OSV)
                 Service = Environment.NewLine & "Version: " & OSV.dwMajorVersion & "." & OSV.dwMinorVersion & "." & _
                           OSV.dwBuildNumber & Environment.NewLine & OSV.szCSDVersion
-                Select Case Len(OSV)
+                Select Case OSV.dwMinorVersion
                     Case 0 : Return "Windows 95" & Service
                     Case 10 : Return "Windows 98" & Service
-                    Case 9 : Return "Windows ME" & Service
+                    Case 90 : Return "Windows ME" & Service
                 End Select
             Else
                 GetVersionEx(OSVEX)
