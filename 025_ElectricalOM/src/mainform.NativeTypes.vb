@@ -41,16 +41,18 @@ Partial Public Class mainform
     End Enum
 
     ''' <summary>
-    ''' Field order is the marshalled layout; do not reorder.
+    ''' Field order is the marshalled layout; do not reorder. The three pointer-sized fields are
+    ''' IntPtr, so the record matches the native one in 32- and 64-bit processes.
+    ''' wProcessorArchitecture and wReserved are the two words of the native dwOemId union.
     ''' </summary>
     Friend Structure SYSTEM_INFO
 
-        Friend dwOemID As Integer
+        Friend wProcessorArchitecture As Short
+        Friend wReserved As Short
         Friend dwPageSize As Integer
-        Friend wProcessorArchitecture As Integer
-        Friend lpMinimumApplicationAddress As Integer
-        Friend lpMaximumApplicationAddress As Integer
-        Friend dwActiveProcessorMask As Integer
+        Friend lpMinimumApplicationAddress As IntPtr
+        Friend lpMaximumApplicationAddress As IntPtr
+        Friend dwActiveProcessorMask As IntPtr
         Friend dwNumberOrfProcessors As Integer
         Friend dwProcessorType As Integer
         Friend dwAllocationGranularity As Integer
