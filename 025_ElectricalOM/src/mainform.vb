@@ -186,7 +186,7 @@ Partial Class mainform
     Private TysoftImport As TysoftImport
     Friend activeFt As FTImport
 
-    Private Declare Function GetVersionAdv Lib "kernel32" Alias "GetVersion" (ByRef lpVersionInformation As OSVERSIONINFO) As Integer
+    Private Declare Function GetVersionAdv Lib "kernel32" Alias "GetVersionEx" (ByRef lpVersionInformation As OSVERSIONINFO) As Integer
     ''' <summary>
     ''' The caller must set the structure's size field to the size of OSVERSIONINFOEX before
     ''' calling, or the call fails. A zero return means failure, and GetLastError then gives the
