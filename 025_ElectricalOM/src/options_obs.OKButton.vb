@@ -25,8 +25,8 @@ Partial Public Class options_obs
     ''' <summary>
     ''' Saves every option to HKCU under regPathToMyApp\Settings\Defaults and mirrors it into the
     ''' in-memory settings. Any exception in the Try block lands in the Catch. That covers a missing
-    ''' key, a missing pen width or a bad conversion. The Catch then overwrites the stored values
-    ''' with fixed defaults, including any the Try had already written.
+    ''' key, a missing pen width or a bad conversion. When the key could not be opened, the Catch
+    ''' creates it and writes fixed defaults. Otherwise it reports the error and returns.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
 
@@ -216,9 +216,14 @@ Partial Public Class options_obs
             key1.SetValue("Default_ShowDescriptionCableType", CheckBox30.Checked, RegistryValueKind.String)
             Default_ShowDescriptionCableType = CheckBox30.Checked
         Catch ex As Exception
+            If key1 IsNot Nothing Then
+                key1.Close()
+                MessageBox.Show(ex.Message, "Registry Error...", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
             ' Creates the whole key path, then reopens it for writing. Every default below goes
             ' through the reopened handle.
-            key1 = Registry.CurrentUser.CreateSubKey(regPathToMyApp & "\Settings\Defaults", RegistryKeyPermissionCheck.ReadWriteSubTree)
+            Registry.CurrentUser.CreateSubKey(regPathToMyApp & "\Settings\Defaults", RegistryKeyPermissionCheck.ReadWriteSubTree).Close()
             key1 = Registry.CurrentUser.OpenSubKey(regPathToMyApp & "\Settings\Defaults", True)
 
             key1.SetValue("EngName", "Όνομα Ηλεκτρολόγου Μηχανικού", RegistryValueKind.String)
