@@ -345,10 +345,10 @@ Module pdFunctions
         Dim x As Double = y_orig + x_orig - (x_orig / Xstep) * Math.Log10(Default_optionsCalcDiscrSensTime * 100)
         Dim xd_0 As Double = y_orig + x_orig - (x_orig / Xstep) * Math.Log10(1)
 
-        Dim UpstreamTimesPoints As List(Of Double) = CType(UpstreamCurve("timesPoints"), List(Of Double))
-        Dim UpstreamcurrentPoints As List(Of Double) = CType(UpstreamCurve("amperesPoints"), List(Of Double))
-        Dim DownstreamTimesPoints As List(Of Double) = CType(DownstreamCurve("timesPoints"), List(Of Double))
-        Dim DownstreamcurrentPoints As List(Of Double) = CType(DownstreamCurve("amperesPoints"), List(Of Double))
+        Dim UpstreamTimesPoints As List(Of Double) = toDoubleList(UpstreamCurve("timesPoints"))
+        Dim UpstreamcurrentPoints As List(Of Double) = toDoubleList(UpstreamCurve("amperesPoints"))
+        Dim DownstreamTimesPoints As List(Of Double) = toDoubleList(DownstreamCurve("timesPoints"))
+        Dim DownstreamcurrentPoints As List(Of Double) = toDoubleList(DownstreamCurve("amperesPoints"))
 
         Dim ll As Integer = CInt(CType(UpstreamCurve("amperesPoints"), Object).Count)
         Dim currentMinDown As Double
@@ -469,13 +469,8 @@ Module pdFunctions
                                     retVal = False
                                     Return retVal
                                 ElseIf currentMaxDown >= currentMaxUp And (currentMaxDown <= y And timesMaxDown <= xd_0 And timesMaxDown >= x Or downstreamtype = "adj") Then
-                                    If (downstreamtype = "adj") Then
-                                        CURVE_commonX = currentMaxDown
-                                        CURVE_commonY = timesMaxDown
-                                    Else
-                                        CURVE_commonX = currentIntersection
-                                        CURVE_commonY = timeIntersection
-                                    End If
+                                    CURVE_commonX = currentMaxDown
+                                    CURVE_commonY = timesMaxDown
                                     retVal = False
                                     Return retVal
                                 End If
@@ -489,19 +484,14 @@ Module pdFunctions
                             currentIntersection = currentP_D_Point
                             timeIntersection = timeP_U_Point
                         ElseIf timeP_D_Point = timeP_U_Point Then
-                            If currentP_D_Point <= y AndAlso timeP_D_Point <= xd_0 AndAlso ((currentP_D <= currentP_U_Point And currentP_D >= currentP_U) Or (currentP_D_Point >= currentP_U And currentP_D_Point <= currentP_U_Point) Or ((currentP_U <= currentP_D_Point And currentP_U >= currentP_D) Or (currentP_U_Point >= currentP_D And currentP_U_Point <= currentP_D_Point))) Then
+                            If currentP_D_Point <= y AndAlso timeP_D_Point <= xd_0 AndAlso timeP_D_Point >= x AndAlso ((currentP_D <= currentP_U_Point And currentP_D >= currentP_U) Or (currentP_D_Point >= currentP_U And currentP_D_Point <= currentP_U_Point) Or ((currentP_U <= currentP_D_Point And currentP_U >= currentP_D) Or (currentP_U_Point >= currentP_D And currentP_U_Point <= currentP_D_Point))) Then
                                 CURVE_commonX = currentP_D_Point
                                 CURVE_commonY = timeP_D_Point
                                 retVal = False
                                 Return retVal
                             ElseIf currentMaxDown >= currentMaxUp And (currentMaxDown <= y And timesMaxDown <= xd_0 And timesMaxDown >= x Or downstreamtype = "adj") Then
-                                If (downstreamtype = "adj") Then
-                                    CURVE_commonX = currentMaxDown
-                                    CURVE_commonY = timesMaxDown
-                                Else
-                                    CURVE_commonX = currentIntersection
-                                    CURVE_commonY = timeIntersection
-                                End If
+                                CURVE_commonX = currentMaxDown
+                                CURVE_commonY = timesMaxDown
                                 retVal = False
                                 Return retVal
                             End If
@@ -541,13 +531,8 @@ Module pdFunctions
                             retVal = False
                             Return retVal
                         ElseIf currentMaxDown >= currentMaxUp And (currentMaxDown <= y And timesMaxDown <= xd_0 And timesMaxDown >= x Or downstreamtype = "adj") Then
-                            If (downstreamtype = "adj") Then
-                                CURVE_commonX = currentMaxDown
-                                CURVE_commonY = timesMaxDown
-                            Else
-                                CURVE_commonX = currentIntersection
-                                CURVE_commonY = timeIntersection
-                            End If
+                            CURVE_commonX = currentMaxDown
+                            CURVE_commonY = timesMaxDown
                             retVal = False
                             Return retVal
                         End If
@@ -603,6 +588,15 @@ Module pdFunctions
         End If
     End Function
 
+    Private Function toDoubleList(value As Object) As List(Of Double)
+        If value Is Nothing OrElse TypeOf value Is List(Of Double) Then Return CType(value, List(Of Double))
+        Dim result As New List(Of Double)
+        For Each itm As Object In CType(value, IEnumerable)
+            result.Add(CDbl(itm))
+        Next
+        Return result
+    End Function
+
     ''' <summary>
     ''' Returns the chart current where a curve reaches chart time timePoint, by straight-line
     ''' interpolation in chart coordinates. "Down" samples the upstream curve and any other value
@@ -613,8 +607,8 @@ Module pdFunctions
         Dim xl As Integer = 0
 
         If UpOrDown = "Down" Then
-            Dim DownstreamTimesPoints As List(Of Double) = CType(UpstreamCurve("timesPoints"), List(Of Double))
-            Dim DowncurrentPoints As List(Of Double) = CType(UpstreamCurve("amperesPoints"), List(Of Double))
+            Dim DownstreamTimesPoints As List(Of Double) = toDoubleList(UpstreamCurve("timesPoints"))
+            Dim DowncurrentPoints As List(Of Double) = toDoubleList(UpstreamCurve("amperesPoints"))
 
             If DownstreamTimesPoints(0) < DownstreamTimesPoints(DownstreamTimesPoints.Count - 1) Then
 
@@ -654,8 +648,8 @@ Module pdFunctions
                 getAmperesAtTime = DowncurrentPoints(0)
             End If
         Else
-            Dim DownstreamTimesPoints As List(Of Double) = CType(DownstreamCurve("timesPoints"), List(Of Double))
-            Dim DowncurrentPoints As List(Of Double) = CType(DownstreamCurve("amperesPoints"), List(Of Double))
+            Dim DownstreamTimesPoints As List(Of Double) = toDoubleList(DownstreamCurve("timesPoints"))
+            Dim DowncurrentPoints As List(Of Double) = toDoubleList(DownstreamCurve("amperesPoints"))
 
             If DownstreamTimesPoints(0) < DownstreamTimesPoints(DownstreamTimesPoints.Count - 1) Then
 
@@ -751,8 +745,12 @@ Module pdFunctions
             ' device.
             If CType(upStream, db).useIncomerSC = False Then Return Nothing
             Dim compUp As db = CType(upStream, db)
+            ' The incomer is the downstream device here, so the board's own CPD is the one above it,
+            ' as in db.getIncomerUpstreamDevice.
             If compUp.useCPD Then
                 UpStreamDeviceIn = compUp.DeviceInSC
+                UpStreamDeviceInTcc = CType(compUp, element).TimeAmperesCurve
+                UpStreamDeviceInSettings = CType(compUp, element).DeviceSettings
             Else
                 'NO USE CPD FOR Common Point
                 Dim ParentNode As Tree.TreeNode = compUp.Parent
