@@ -260,8 +260,9 @@ Partial Public Class reportview
     End Sub
 
     Private Sub TemplateFilesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TemplateFilesToolStripMenuItem.Click
-        Dim frm As New ReportFromExcelOptions
-        frm.ShowDialog(Me)
+        Using frm As New ReportFromExcelOptions
+            frm.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub ToolStripButtonNotesForReport_Click(sender As Object, e As EventArgs) Handles ToolStripButtonNotesForReport.Click
