@@ -273,6 +273,8 @@ Partial Public Class reportview
             ' The schematic watermark is saved here and put back after the loop, so the user
             ' watermark only affects the report output.
             Dim s As String = main._schematics_control.WaterMark
+            Dim schematicWaterMarkColor = main._schematics_control.WaterMarkColor
+            Dim schematicWaterMarkTransparency = main._schematics_control.WaterMarkTransparency
 
             If UserWaterMark IsNot Nothing AndAlso UserWaterMark.Length > 0 Then
                 main._schematics_control.WaterMark = UserWaterMark
@@ -304,6 +306,8 @@ Partial Public Class reportview
                 nextPage += 1
             Next
             main._schematics_control.WaterMark = s
+            main._schematics_control.WaterMarkColor = schematicWaterMarkColor
+            main._schematics_control.WaterMarkTransparency = schematicWaterMarkTransparency
             main.LayersComboBox.SelectedIndex = currentlayer
             progressV += 1
         End If
@@ -360,6 +364,8 @@ Partial Public Class reportview
 
             ' The plan watermark is saved and restored the same way as the schematic watermark.
             Dim planWaterMark As String = main.Plan.WaterMark
+            Dim planWaterMarkColor = main.Plan.WaterMarkColor
+            Dim planWaterMarkTransparency = main.Plan.WaterMarkTransparency
 
             If UserWaterMark IsNot Nothing AndAlso UserWaterMark.Length > 0 Then
                 main.Plan.WaterMark = UserWaterMark
@@ -374,6 +380,8 @@ Partial Public Class reportview
                 SubTitleNum += 1
             Next
             main.Plan.WaterMark = planWaterMark
+            main.Plan.WaterMarkColor = planWaterMarkColor
+            main.Plan.WaterMarkTransparency = planWaterMarkTransparency
 
             main.Plan.LayersTree1.TreeView1.SelectedNode = SelectedNode
 
