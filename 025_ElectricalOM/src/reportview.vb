@@ -271,13 +271,17 @@ Partial Public Class reportview
         Dim list = main.ProjectData.ReportAttachedPdfs
         If list Is Nothing Then Return
         Dim files As New List(Of KeyValuePair(Of ReportCustomPage, String))
+        Dim pageCounts As New Dictionary(Of String, Integer)
         ' Files are collected first, so a list with no usable file adds no title, no page and no
         ' progress step.
         For Each p In list
             If p.Included Then
                 Dim pageCount As Integer
                 Dim file = CustomPageFile(p, pageCount)
-                If file IsNot Nothing Then files.Add(New KeyValuePair(Of ReportCustomPage, String)(p, file))
+                If file IsNot Nothing Then
+                    files.Add(New KeyValuePair(Of ReportCustomPage, String)(p, file))
+                    pageCounts(file) = pageCount
+                End If
             End If
         Next
         If files.Count = 0 Then Return
@@ -291,7 +295,7 @@ Partial Public Class reportview
             pages.Add(CStr(TitleNum) & "." & CStr(SubTitleNum) & ". " & f.Key.Description, New Object() {nextPage, False})
             SubTitleNum += 1
             ReportsToMerge.AddFile(f.Value)
-            nextPage += 1
+            nextPage += pageCounts(f.Value)
         Next
         progressV += 1
     End Sub
