@@ -259,7 +259,7 @@ Module valvanix_schedules_functions
 
                 If spare.OccupiedBySwitchboard Then
                     Dim db_tmp As db = DirectCast(r, spare).Switchboard.Treenode
-                    If db_tmp.useCPD AndAlso r.DeviceInSC.IDn_RCD(db_tmp.DeviceSettings) > 0 Then
+                    If db_tmp.useCPD AndAlso db_tmp.DeviceInSC.IDn_RCD(db_tmp.DeviceSettings) > 0 Then
                         Return db_tmp.DeviceInSC.IDn_RCD(db_tmp.DeviceSettings)
                     ElseIf db_tmp.use_rcd Then
                         Return db_tmp.IDn_RCD
@@ -679,6 +679,7 @@ Module valvanix_schedules_functions
                                 If ElcbMerge Is Nothing Then
                                     ElcbMerge = CType(row, valvanix_row)._element.Parent
                                     indexMergeForELCB = o(0) + offset
+                                    RowCount = 0
                                 Else
                                     If CType(row, valvanix_row)._element.Parent IsNot ElcbMerge Then
                                         Merge(ws, type, indexMergeForELCB, indexColumnMergeForELCB, "&c_ELCB", ElcbMerge, RowCount - 1)
