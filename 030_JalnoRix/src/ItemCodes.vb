@@ -147,6 +147,7 @@ Public Class ItemCodes
                 Else
                     DataGridView1.Rows(e.RowIndex).Cells(2).ErrorText = "Please enter a number"
                     MessageBox.Show("Please enter a number", "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    e.Cancel = True
                 End If
             End If
         End If
