@@ -269,10 +269,12 @@ Public Class Layers
         Me.RebuildTree()
         ' The previous selection is found again by layer name at any depth, because the rebuild
         ' replaces every node.
-        Dim N As TreeNode() = Me.TreeView1.Nodes.Find(name, True)
-        If N.Length > 0 Then
-            Me.TreeView1.SelectedNode = N(0)
-            Me.TreeView1.SelectedNode.EnsureVisible()
+        If name.Length > 0 Then
+            Dim N As TreeNode() = Me.TreeView1.Nodes.Find(name, True)
+            If N.Length > 0 Then
+                Me.TreeView1.SelectedNode = N(0)
+                Me.TreeView1.SelectedNode.EnsureVisible()
+            End If
         End If
     End Sub
     Private Sub DeleteLayer(ByVal n As TreeNode)
@@ -293,6 +295,10 @@ Public Class Layers
             ' Layers that still hold entities are refused.
             If Me.ActiveDoc.GetUsedLayers.FindName(l.Name) IsNot Nothing Then
                 MessageBox.Show("The layer is been used and cannot be deleted. Remove any entities from the layer and try again.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
+            End If
+            If Me.TreeView1.SelectedNode.Nodes.Count > 0 Then
+                MessageBox.Show("Please remove all the sub pages first", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return
             End If
             ' The active layer is moved to "0" first so the layer being deleted is not left
@@ -400,6 +406,7 @@ Public Class Layers
             If res = System.Windows.Forms.DialogResult.OK Then
                 Me.ButtonColor.BackColor = Me.TreeView1.SelectedNode.Tag.PenColor.SystemColor
             End If
+            F.Dispose()
 
         End If
 
@@ -520,6 +527,7 @@ Public Class Layers
                 ' The edited colour object is stored back in PrintColor.
                 l.XProperties.Item("PrintColor") = lc
             End If
+            F.Dispose()
 
         End If
     End Sub
