@@ -73,12 +73,21 @@ Partial Public Class LayersTree
             ' selectedNode.Index is read after Remove, so the dragged node always lands just
             ' before the target node.
             dragNode.Remove() : TreeView1.Nodes.Insert(selectedNode.Index, dragNode)
-        ElseIf Not dragNode.Parent Is Nothing AndAlso selectedNode IsNot dragNode AndAlso selectedNode IsNot dragNode.Parent AndAlso selectedNode.Parent IsNot dragNode Then
+        ElseIf Not dragNode.Parent Is Nothing AndAlso selectedNode IsNot dragNode AndAlso selectedNode IsNot dragNode.Parent AndAlso selectedNode.Parent IsNot dragNode AndAlso Not IsDescendantOf(selectedNode, dragNode) Then
             ' This handler only moves tree nodes. Layers and their "Parent" property are not
             ' changed here.
             dragNode.Remove() : selectedNode.Nodes.Add(dragNode) : selectedNode.Expand()
         End If
     End Sub
+
+    Private Function IsDescendantOf(ByVal node As TreeNode, ByVal ancestor As TreeNode) As Boolean
+        Dim p As TreeNode = node.Parent
+        While p IsNot Nothing
+            If p Is ancestor Then Return True
+            p = p.Parent
+        End While
+        Return False
+    End Function
 
 
 #End Region
