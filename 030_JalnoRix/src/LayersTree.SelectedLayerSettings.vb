@@ -360,7 +360,7 @@ Partial Public Class LayersTree
             l.Name = l.Label & "." & name
             l.Update()
         Else
-            Dim parentlayername As String = n.Parent.Tag.Label & "."
+            Dim parentlayername As String = ""
             Dim nn As TreeNode = n
 
             Do While nn IsNot Nothing
