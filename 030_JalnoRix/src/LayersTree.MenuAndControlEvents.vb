@@ -297,7 +297,9 @@ Partial Public Class LayersTree
             c = SystemColors.HighlightText
             If e.Node.ForeColor = Color.Red Then c = Color.Red
 
-            e.Graphics.FillRectangle(New SolidBrush(Color.CornflowerBlue), e.Bounds)
+            Using br As New SolidBrush(Color.CornflowerBlue)
+                e.Graphics.FillRectangle(br, e.Bounds)
+            End Using
             ControlPaint.DrawFocusRectangle(e.Graphics, e.Bounds, c, Color.CornflowerBlue)
             TextRenderer.DrawText(e.Graphics, e.Node.Text, f, e.Bounds, c, Color.CornflowerBlue, TextFormatFlags.VerticalCenter)
         Else
@@ -306,7 +308,9 @@ Partial Public Class LayersTree
             Dim c As Color = e.Node.ForeColor
             If c = Color.Empty Then c = e.Node.TreeView.ForeColor
 
-            e.Graphics.FillRectangle(New SolidBrush(Color.Empty), e.Bounds)
+            Using br As New SolidBrush(Color.Empty)
+                e.Graphics.FillRectangle(br, e.Bounds)
+            End Using
             TextRenderer.DrawText(e.Graphics, e.Node.Text, f, e.Bounds, c, Color.Empty, TextFormatFlags.VerticalCenter)
 
         End If
@@ -413,9 +417,9 @@ Partial Public Class LayersTree
             If x.Name = "Parent" Then Continue For
             If x.Name = "FrameName" Then Continue For
             If x.Name = "Layer_GUID" Then Continue For
-            ' PrintColor is cloned so the source and the copy do not share one vdColor object.
+            ' PrintColor and XrefColor are cloned so the source and the copy do not share one vdColor object.
             ' Other values are assigned as they are.
-            If x.Name = "PrintColor" Then
+            If x.Name = "PrintColor" OrElse x.Name = "XrefColor" Then
                 Dim c As vdColor = CType(x.PropValue, vdColor)
                 c.SetUnRegisterDocument(Plan.ActiveDoc)
                 l.XProperties(x.Name) = c.Clone
