@@ -69,6 +69,13 @@ Public Class Plan3D
         ActiveDoc.GlobalRenderProperties.ShowHatches = False
         OutBox = New Box
         SymbolsBox = New Box
+        Figures.Clear()
+        Spaces.Clear()
+        Xrefs.Clear()
+        Wires.Clear()
+        Symbols.Clear()
+        Groups.Clear()
+        Parent.CheckedListBox1.Items.Clear()
 
         Dim unitFactor = Plan.UnitFactor
 
