@@ -171,18 +171,19 @@ Public Class Plan3DViewer
             Try
                 ' The image takes the control's current pixel size, so a larger window gives a
                 ' larger file.
-                Dim bmp As Bitmap = New Bitmap(Me.Plan3D.Width, Me.Plan3D.Height)
+                Using bmp As Bitmap = New Bitmap(Me.Plan3D.Width, Me.Plan3D.Height)
 
-                Dim originalBackgroundColor As System.Drawing.Color = Me.Plan3D.ActiveDoc.Palette.Background
-                ' White is used only for the render. The previous background is put back right
-                ' after.
-                Me.Plan3D.ActiveDoc.Palette.Background = Color.White
+                    Dim originalBackgroundColor As System.Drawing.Color = Me.Plan3D.ActiveDoc.Palette.Background
+                    ' White is used only for the render. The previous background is put back right
+                    ' after.
+                    Me.Plan3D.ActiveDoc.Palette.Background = Color.White
 
-                Me.Plan3D.ActiveDoc.Model.RenderToBitmap(bmp)
+                    Me.Plan3D.ActiveDoc.Model.RenderToBitmap(bmp)
 
-                Me.Plan3D.ActiveDoc.Palette.Background = originalBackgroundColor
+                    Me.Plan3D.ActiveDoc.Palette.Background = originalBackgroundColor
 
-                bmp.Save(dialog.FileName)
+                    bmp.Save(dialog.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                End Using
 
                 MessageBox.Show("Image saved!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
