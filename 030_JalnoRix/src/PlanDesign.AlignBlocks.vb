@@ -170,7 +170,7 @@ Partial Public Class PlanDesign
         End If
         ' Only the segment under the mouse is used. Lines and arcs are handled, and other segment
         ' types do nothing.
-        Dim segment As vdCurve = p.GetSegmentAtPoint(a.MouseLocation)
+        Dim segment As vdCurve = p.GetSegmentAtPoint(ent)
         If segment Is Nothing Then Exit Sub
         If TypeOf (segment) Is vdLine Then
             Call AlignBlockToLine(a, b, segment)
