@@ -547,6 +547,8 @@ Partial Public Class PlanDesign
 
                     End If
 
+                    form.Dispose()
+
                     grou.UnderApplyMeasurements = False
                 End If
 
