@@ -170,6 +170,7 @@ Partial Public Class PlanDesign
         ' Zoom is let through untouched, so zooming inside another action does not reset the
         ' context menu, autosave or action state.
         If actionName Is Nothing OrElse actionName.ToLower <> "zoom" Then
+            If actionName Is Nothing Then actionName = String.Empty
             If IsDemo AndAlso actionName.ToLower.Contains("print") Then
                 cancel = True
                 MessageBox.Show("License restriction. Action denied.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -458,6 +459,7 @@ Partial Public Class PlanDesign
                         space = New vdMText(ActiveDoc, "", New gPoint, 0.25 * UnitFactor)
                         space.XProperties("Space") = s.Handle
                         ActiveDoc.Model.Entities.Add(space)
+                        s.XProperties("SpaceText") = space.Handle
                     End If
                     If RepositionText Then
                         ' Update first, so that Area and BoundingBox reflect the new vertices.
