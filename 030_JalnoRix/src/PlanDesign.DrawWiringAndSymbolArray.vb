@@ -403,12 +403,13 @@ Partial Public Class PlanDesign
 
 
                         If ArrayProperties.CheckBoxWiring.Checked Then
-                            ' These vertical wires are not added to ListOfBaseWiles, so the
-                            ' start/end symbol pass and the circuit grouping below leave them out.
+                            ' These vertical wires are also added to ListOfBaseWiles, so the
+                            ' start/end symbol pass and the circuit grouping below include them.
                             Dim wire As WireLine = WiringProperties.getWire(ins2, text2, pl, scir.getGroupName)
 
                             'Select or rotate wire
                             ActiveDoc.Model.Entities.AddItem(wire)
+                            ListOfBaseWiles.Add(wire)
 
                             If ArrayProperties.CheckBoxRotate.Checked Then
                                 sel.AddItem(wire)
@@ -489,6 +490,7 @@ Partial Public Class PlanDesign
                             ActiveDoc.Redraw(True)
 
                         End If
+                        fm.Dispose()
                         grou.UnderApplyMeasurements = False
 
                     End If
