@@ -331,6 +331,7 @@ Partial Public Class PlanDesign
                             If TypeOf fig Is vdPolyline Then pol2 = CType(fig, vdPolyline)
                         Next
                     Catch ex As Exception
+                        MessageBox.Show("Wall error " & ex.Message, "Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
                     ' An offset that returns to its start within 0.00001 and has more than three
                     ' vertices is treated as a closed loop.
