@@ -85,7 +85,7 @@ Partial Public Class PlanDesign
             text.Layer = rect.Layer
             ' The text starts at the swatch midpoint, so it is moved past the swatch with a 0.15
             ' gap.
-            text.InsertionPoint.x += rect.Width + 0.15
+            text.InsertionPoint.x += rect.Width / 2 + 0.15
             text.Update()
             ent.Add(rect)
             ent.Add(text)
