@@ -322,7 +322,6 @@ Partial Public Class PlanDesign
                 legendBox.AddBox(wireTextBox)
             Next
 
-            wiresItemCompositionTotal.Clear()
             For Each key In wiresItemCompositionTotal.Keys
                 Dim _comp As String = key & "x" & Math.Round(wiresItemCompositionTotal(key), 1) & "m"
                 Dim _text As New vdMText(ActiveDoc, _comp, legendBox.LowerRight + (New Vector(0.3, 0, 0) * 1), 0.15)
