@@ -231,6 +231,7 @@ Partial Public Class PlanDesign : Inherits UserControl
                         Dim img As New System.Drawing.Bitmap(20, 20)
                         Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(img)
                         g.Clear(mColor.SystemColor)
+                        g.Dispose()
                         ' Row layout: 0 group name, 1 description with parent, 2 length rounded to
                         ' 2 places, 3 FigureCount xproperty, 4 colour swatch, 5 tree node. Item 5
                         ' is used only by the sort and is not added to the grid.
@@ -250,10 +251,10 @@ Partial Public Class PlanDesign : Inherits UserControl
         mList.Sort(Function(x As Object, y As Object) As Integer
                        Dim xnode As TreeNode = x(5)
                        Dim ynode As TreeNode = y(5)
-                       If xnode.TreeNodeType = TreeNode.EnumTreeNodeType.PArameters Then
+                       If xnode.TreeNodeType = TreeNode.EnumTreeNodeType.PArameters AndAlso ynode.TreeNodeType <> TreeNode.EnumTreeNodeType.PArameters Then
                            Return -1
                        End If
-                       If ynode.TreeNodeType = TreeNode.EnumTreeNodeType.PArameters Then
+                       If ynode.TreeNodeType = TreeNode.EnumTreeNodeType.PArameters AndAlso xnode.TreeNodeType <> TreeNode.EnumTreeNodeType.PArameters Then
                            Return 1
                        End If
                        Dim xELement As ElectricalOMCommon.element = xnode
@@ -313,11 +314,13 @@ Partial Public Class PlanDesign : Inherits UserControl
                 Catch ex As Exception
 
                 End Try
+                fc.Dispose()
                 If res = DialogResult.OK Then
                     MGroup.XProperties(EnumXpropertiesSymbolContainer.vdColorXprop.ToString()) = mcolor
                     Dim img As New System.Drawing.Bitmap(20, 20)
                     Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(img)
                     g.Clear(mcolor.SystemColor)
+                    g.Dispose()
                     DataGridViewGroups.Rows.Item(e.RowIndex).Cells(e.ColumnIndex).Value = img
                     ActiveDoc.Redraw(True)
                 End If
