@@ -114,11 +114,11 @@ Partial Public Class PlanDesign
 
                             _main.FinalCircuitEditorForGrid.Dialog1_Load()
 
-                            If conduit_length > 0.0 Then
+                            If conduit_length > 0.0 And (type = 0 Or type = 2) Then
                                 _main.FinalCircuitEditorForGrid.NumericUpDown1.value = conduit_length
                             End If
 
-                            If total_length > 0.0 Then
+                            If total_length > 0.0 And (type = 0 Or type = 1) Then
                                 _main.FinalCircuitEditorForGrid.TextBox4.Text = Math.Round(total_length, 2)
 
                                 ' Only for final-circuit diversity types with more than one unit
