@@ -176,7 +176,7 @@ Partial Public Class PlanDesign
                             ' on any single entry are ignored.
                             For Each imgdf As vdImageDef In ExportDoc.Images
                                 Try
-                                    If imgdf.FileName = "C:\Users\user\AppData\Roaming\GARVAVIK Ltd\ElectricalOM\ElectricalOM.png" Then imgdf.Deleted = True : Exit For
+                                    If imgdf.FileName = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "GARVAVIK Ltd", "ElectricalOM", "ElectricalOM.png") Then imgdf.Deleted = True : Exit For
                                 Catch ex As Exception
 
                                 End Try
@@ -237,6 +237,8 @@ Partial Public Class PlanDesign
                     MessageBox.Show("Export completed: " & CType(expcount, String), "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             End If
+            fbd.Dispose()
+            ls.Dispose()
 
         Catch ex As Exception
             MessageBox.Show("Export error " & ex.Message, "Message", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -245,8 +247,8 @@ Partial Public Class PlanDesign
             LayersTree1.TreeView1.SelectedNode = tmsn
             LayersTree1.ResumeLayout()
             ElectricalOMCommon.ControlSuspendLayout.ResumePaint(LayersTree1, True)
-            _DrawingCommands.SuspendLayout()
-            ElectricalOMCommon.ControlSuspendLayout.SuspendPaint(_DrawingCommands)
+            _DrawingCommands.ResumeLayout()
+            ElectricalOMCommon.ControlSuspendLayout.ResumePaint(_DrawingCommands, True)
         End If
         Me.ActiveDoc.UndoHistory.PopEnable()
         Me.Cursor = Cursors.Default
