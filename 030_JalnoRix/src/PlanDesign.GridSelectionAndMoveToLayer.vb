@@ -116,6 +116,7 @@ Partial Public Class PlanDesign
             End If
 
         ElseIf e.ColumnIndex = 4 Then
+            If Not IsNumeric(DataGridViewGroupWires.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then Exit Sub
             w.EndLength = CDbl(DataGridViewGroupWires.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
             rebuild = True
         ElseIf e.ColumnIndex = 5 Then
