@@ -153,6 +153,7 @@ Partial Public Class PlanDesign
                 End If
 
                 ActiveDoc.SupportPath += dlgopen.SelectedPath
+                Dim failed As New List(Of String)
 
                 For Each ent As vdFigure In ActiveDoc.Model.Entities
                     If TypeOf ent Is vdInsert AndAlso ent.Deleted = False Then
@@ -173,8 +174,9 @@ Partial Public Class PlanDesign
                                 ins.Block.XrefReLoad()
                                 ins.Block.Update()
                                 ins.Update()
+                                If ins.Block.ExternalReference Is Nothing Then failed.Add(filename)
                             Catch ex As Exception
-
+                                failed.Add(filename + ": " + ex.Message)
                             End Try
 
                             ActiveDoc.UndoHistory.PopEnable()
@@ -183,6 +185,9 @@ Partial Public Class PlanDesign
                 Next
 
                 ActiveDoc.Redraw(True)
+                If failed.Count > 0 Then
+                    MessageBox.Show("The following external references could not be reloaded:" + Environment.NewLine + String.Join(Environment.NewLine, failed), "Warning", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                End If
                 MessageBox.Show("Please save and re-open the project for the changes to appear", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
 
