@@ -223,6 +223,7 @@ Partial Public Class PlanDesign
             Dim b As New SolidBrush(layer.PenColor.SystemColor)
             g.FillRectangle(b, New RectangleF(0, 0, 20, 20))
             b.Dispose()
+            g.Dispose()
             Dim i As Integer = layers.DataGridView1.Rows.Add(layer.Name, bmp, (Not layer.Frozen AndAlso layer.On), Nothing)
             layers.DataGridView1.Rows.Item(i).Cells(1).Tag = layer.PenColor.SystemColor
             ' Stores each layer's original colour and a state flag, keyed by the layer object.
@@ -328,6 +329,7 @@ Partial Public Class PlanDesign
             ActiveDoc.MultilineStyles.Add(newmline)
             ActiveDoc.ActiveMultiLineStyle = newmline
             ActiveDoc.UndoHistory.PopEnable()
+            vdcmp.Dispose()
         End If
     End Sub
 
