@@ -161,7 +161,7 @@ Partial Public Class PlanDesign
 
             SymbolsLibrary.Dispose()
 
-            ActiveDoc.ActionRemoveAll(False)
+            ActiveDoc?.ActionRemoveAll(False)
             If _pvRestTimer IsNot Nothing Then
                 _pvRestTimer.Stop()
                 _pvRestTimer.Dispose()
