@@ -243,6 +243,7 @@ Partial Public Class PlanDesign
             ActiveDoc.MultilineStyles.Add(newMspace)
             ActiveDoc.ActiveMultiLineStyle = newMspace
             For Each m As MiviTro.Professional.vdPrimaries.vdMultilineStyle In src.Document.MultilineStyles
+                If m.Name = src.Document.ActiveMultiLineStyle.Name Then Continue For
                 If ActiveDoc.MultilineStyles.FindName(m.Name) IsNot Nothing Then
                     ActiveDoc.MultilineStyles.RemoveItem(ActiveDoc.MultilineStyles.FindName(m.Name))
                 End If
@@ -272,8 +273,7 @@ Partial Public Class PlanDesign
     Public Sub setCustomVDFSupportPath(Optional updateDocument As Boolean = True)
         Dim pathString As String = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\"
         If VdFramedControl1.BaseControl.ActiveDocument.SupportPath Is Nothing OrElse VdFramedControl1.BaseControl.ActiveDocument.SupportPath.Length = 0 Then
-            If Not VdFramedControl1.BaseControl.ActiveDocument.SupportPath.EndsWith(";") Then VdFramedControl1.BaseControl.ActiveDocument.SupportPath &= ";"
-            VdFramedControl1.BaseControl.ActiveDocument.SupportPath &= pathString
+            VdFramedControl1.BaseControl.ActiveDocument.SupportPath = pathString
         ElseIf Not VdFramedControl1.BaseControl.ActiveDocument.SupportPath.Contains(pathString) Then
             If Not VdFramedControl1.BaseControl.ActiveDocument.SupportPath.EndsWith(";") Then VdFramedControl1.BaseControl.ActiveDocument.SupportPath &= ";"
             VdFramedControl1.BaseControl.ActiveDocument.SupportPath &= pathString
