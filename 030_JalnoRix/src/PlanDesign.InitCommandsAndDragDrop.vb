@@ -172,13 +172,14 @@ Partial Public Class PlanDesign
                 End If
             End If
             If mustcorrect Then
-                blk.Entities.RemoveAll()
                 Dim nblk As vdBlock = _main.__schematics_control.ActiveDoc.Blocks.FindName("VDDIM_DEFAULT").Clone(ActiveDoc)
+                If blk Is Nothing Then blk = ActiveDoc.Blocks.Add("VDDIM_DEFAULT")
+                blk.Entities.RemoveAll()
                 For Each fig As vdFigure In nblk.Entities
                     Dim nf As vdFigure = fig.Clone(Nothing)
                     blk.Entities.AddItem(nf)
-                    CType(fig, MiviTro.Professional.vdObjects.vdBaseObject).SetUnRegisterDocument(Nothing)
-                    fig.Layer = ActiveDoc.Layers.FindName("0")
+                    CType(nf, MiviTro.Professional.vdObjects.vdBaseObject).SetUnRegisterDocument(Nothing)
+                    nf.Layer = ActiveDoc.Layers.FindName("0")
                 Next
             End If
 
@@ -418,7 +419,7 @@ Partial Public Class PlanDesign
                     Dim CanSelect As Boolean = True
                     If TypeOf entdv Is CustomVDFObjects.Plan.BaseSymbol AndAlso Not CheckFilterDraw(entdv) Then
                         CanSelect = False
-                    ElseIf TypeOf entdv Is vdInsert AndAlso CType(entdv, vdInsert).Block.Name.StartsWith("_frame_box") Then
+                    ElseIf TypeOf entdv Is vdInsert AndAlso CType(entdv, vdInsert).Block IsNot Nothing AndAlso CType(entdv, vdInsert).Block.Name.StartsWith("_frame_box") Then
                         CanSelect = False
                     End If
 
