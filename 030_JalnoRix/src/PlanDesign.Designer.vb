@@ -1322,7 +1322,7 @@ Partial Class PlanDesign
         '
         'NavBarControlGroups
         '
-        Me.NavBarControlGroups.ActiveGroup = Me.NavBarGroupSymbolsReference
+        Me.NavBarControlGroups.ActiveGroup = Me.NavBarGroupSymbolsInGroup
         Me.NavBarControlGroups.Controls.Add(Me.NavBarGroupControlContainer5)
         Me.NavBarControlGroups.Controls.Add(Me.NavBarGroupControlContainer6)
         Me.NavBarControlGroups.Dock = System.Windows.Forms.DockStyle.Fill
