@@ -32,7 +32,7 @@ Public Class ReferenceFigure
             If insert.XProperties("IsImage") Is Nothing Then
                 Dim FilePath As String = insert.Block.ExternalReferencePath.ToLower
                 insert.Document.UndoHistory.PushEnable(False)
-                insert.XProperties("IsImage") = FilePath.EndsWith(".png") OrElse FilePath.EndsWith(".jpg") OrElse FilePath.EndsWith(".bmp")
+                insert.XProperties("IsImage") = FilePath.EndsWith(".png") OrElse FilePath.EndsWith(".jpg") OrElse FilePath.EndsWith(".jpeg") OrElse FilePath.EndsWith(".bmp")
                 insert.Document.UndoHistory.PopEnable()
             End If
             Return CBool(insert.XProperties("IsImage"))
@@ -238,8 +238,8 @@ Public Class ReferenceFigure
                     Dim path As String = System.IO.Path.GetDirectoryName(strCurrentFilePath)
                     Dim MyFileName As String = System.IO.Path.GetFileName(insert.Block.ExternalReferencePath)
                     If System.IO.File.Exists(path & "\" & MyFileName) Then
-                        If Not doc.SupportPath.Contains(path & "\" & MyFileName) Then
-                            doc.SupportPath &= ";" & path & "\" & MyFileName
+                        If Array.IndexOf(doc.SupportPath.Split(";"c), path) < 0 Then
+                            doc.SupportPath &= ";" & path
                         End If
                         Return path & "\" & MyFileName
                     Else
@@ -268,6 +268,7 @@ Public Class ReferenceFigure
                 End If
             End If
             insert.Block.ExternalReferencePath = value
+            insert.XProperties("IsImage") = Nothing
             ' Reload first. Then move the block origin to the lower-left of the new contents and
             ' update the block before the insert, so the insert's bounding box reflects the new
             ' file.
@@ -421,12 +422,11 @@ Public Class ReferenceFigure
     ''' <remarks></remarks>
     Friend Class FilteredFileNameEditor
         Inherits UITypeEditor
-        Private ofd As New OpenFileDialog()
         Public Overrides Function GetEditStyle(ByVal context As ITypeDescriptorContext) As UITypeEditorEditStyle
             Return UITypeEditorEditStyle.Modal
         End Function
         Public Overrides Function EditValue(ByVal context As ITypeDescriptorContext, ByVal provider As IServiceProvider, ByVal value As Object) As Object
-            Dim ofd As New OpenFileDialog()
+            Using ofd As New OpenFileDialog()
             If value IsNot Nothing Then
                 ofd.FileName = value.ToString()
                 Try
@@ -448,6 +448,7 @@ Public Class ReferenceFigure
             Else
                 Return MyBase.EditValue(context, provider, value)
             End If
+            End Using
         End Function
 
     End Class
