@@ -291,6 +291,7 @@ Public Class SpaceFigure
                 ' The handle is stored so SpaceMText and the text setters can find this label
                 ' again.
                 _fig.XProperties("SpaceText") = st.Handle
+                st.visibility = If(value, vdFigure.VisibilityEnum.Visible, vdFigure.VisibilityEnum.Invisible)
             Else
                 st.visibility = If(value, vdFigure.VisibilityEnum.Visible, vdFigure.VisibilityEnum.Invisible)
             End If
