@@ -233,6 +233,8 @@ Public Class SymbolCircuitProperties
                 Dim elname As String = Elements(ComboBoxFC.SelectedIndex - 1).Name
                 Dim cont As New Plan.SymbolContainer(_PlanDesign.ActiveDoc, elname)
                 _PlanDesign.ActiveDoc.UndoHistory.PushEnable(False)
+                Try
+                If cont.Group IsNot Nothing Then
                 cont.Group.XProperties("Way") = Elements(ComboBoxFC.SelectedIndex - 1).WaysPosition
                 Dim par = CType(Elements(ComboBoxFC.SelectedIndex - 1), ElectricalOMCommon.Tree.TreeNode).Parent
                 ' The feeder is the supply's text when the parent is a supply, or the board's
@@ -242,7 +244,10 @@ Public Class SymbolCircuitProperties
                 ElseIf TypeOf par Is ElectricalOMCommon.db Then
                     cont.Group.XProperties("Feeder") = CType(par, ElectricalOMCommon.element).PlanPrefix
                 End If
+                End If
+                Finally
                 _PlanDesign.ActiveDoc.UndoHistory.PopEnable()
+                End Try
                 Return Elements(ComboBoxFC.SelectedIndex - 1).Name
             ElseIf ComboBoxDBs.SelectedIndex > 0 Then
                 Return DBs(ComboBoxDBs.SelectedIndex - 1).Name
