@@ -69,7 +69,7 @@ Public Class SymbolConverter
                         End If
 
                         ' A cancelled dialog returns the incoming value unchanged. Any exception
-                        ' returns Nothing.
+                        ' also returns the incoming value.
                         If library.ShowDialog = Windows.Forms.DialogResult.OK Then
                             value = library.selectedBlock
                         End If
@@ -79,7 +79,7 @@ Public Class SymbolConverter
 
 
             Catch err As Exception
-                Return Nothing
+                Return value
             End Try
         End Function
 
@@ -125,7 +125,7 @@ Public Class SymbolConverter
 
 
             Catch err As Exception
-                Return Nothing
+                Return value
             End Try
         End Function
 
