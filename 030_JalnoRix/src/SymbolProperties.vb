@@ -33,7 +33,7 @@ Public Class SymbolProperties
             If wir.TextBoxArrowText.Text.Length > 0 Or Fig IsNot Nothing Then wire.ArrowText = wir.TextBoxArrowText.Text
             wire.ExtraLength = wir.NumericUpDownArrowExtraLength.Value
             wire.SymbolAtEnd = wir.CheckBoxSymbolAtTheEnd.Checked
-        Else
+        ElseIf sgen IsNot Nothing Then
             If sgen.TextBoxPrefix.Text.Length > 0 Or Fig IsNot Nothing Then b.LabelGeneral = sgen.TextBoxPrefix.Text
             If slp.CheckBoxShowPrefix.CheckState <> CheckState.Indeterminate Or Fig IsNot Nothing Then b.ShowCircuitPrefix = slp.CheckBoxShowPrefix.Checked
             If slp.CheckBoxWay.CheckState <> CheckState.Indeterminate Or Fig IsNot Nothing Then b.ShowWay = slp.CheckBoxWay.Checked
