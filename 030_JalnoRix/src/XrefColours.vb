@@ -193,21 +193,22 @@ Public NotInheritable Class XrefColours
         st.Applied = ""                          ' to be re-evaluated
     End Sub
 
-    ''' <summary>Applies the colour rule to a figure: on an overridden layer (or inside
-    ''' a figure that is) -> ByLayer, otherwise in monochrome -> ByBlock; in monochrome
+    ''' <summary>Applies the colour rule to a figure: on an overridden layer -> ByLayer,
+    ''' inside a figure that is -> ByBlock, otherwise in monochrome -> ByBlock; in monochrome
     ''' the inline colour codes of MText are removed. Attributes and block figures
     ''' follow the same rule.</summary>
     Private Shared Sub Apply(f As vdFigure, inColoured As Boolean, mono As Boolean, coloured As Dictionary(Of String, Color), done As HashSet(Of vdBlock))
         If f Is Nothing Then Return
         ' inColoured passes down, so an insert's attributes and block figures follow its
         ' overridden layer whatever their own layer is.
-        Dim c = inColoured OrElse (f.Layer IsNot Nothing AndAlso coloured.ContainsKey(f.Layer.Name))   ' overridden layer
+        Dim own = f.Layer IsNot Nothing AndAlso coloured.ContainsKey(f.Layer.Name)   ' overridden layer
+        Dim c = inColoured OrElse own
         Dim flipByLayer = c OrElse mono
         If flipByLayer Then
             For Each col In ColoursOf(f)
                 ' In monochrome, coloured is empty and c is false, so each figure gets either
                 ' ByLayer or ByBlock, never both.
-                If c Then col.ByLayer = True Else col.ByBlock = True
+                If own Then col.ByLayer = True Else col.ByBlock = True
             Next
         End If
         ' In monochrome the \Cn; inline colour codes are removed from the figure's MText
