@@ -70,6 +70,7 @@ Public Class XrefLayerSelection
                         Dim SolidBrush As New SolidBrush(f2.Color)
                         g2.FillRectangle(SolidBrush, New RectangleF(0, 0, 20, 20))
                         SolidBrush.Dispose()
+                        g2.Dispose()
                         ColorLayer(l, f2.Color)
                         ' This keeps the last colour chosen per layer, which FormClosing writes
                         ' back to the reference.
@@ -87,6 +88,7 @@ Public Class XrefLayerSelection
                     Dim SolidBrush As New SolidBrush(f2.Color)
                     g2.FillRectangle(SolidBrush, New RectangleF(0, 0, 20, 20))
                     SolidBrush.Dispose()
+                    g2.Dispose()
                     ColorLayer(l, f2.Color)
                     If ColorsLayersDic.ContainsKey(l) = False Then
                         ColorsLayersDic.Add(l, f2.Color)
@@ -307,9 +309,12 @@ Public Class XrefLayerSelection
                 ' Undo recording is turned off while the reference is written, so saving does not
                 ' become an undo step. PopEnable must pair with this PushEnable.
                 _Plan.ActiveDoc.UndoHistory.PushEnable(False)
-                refFig.LayersVisibility = layersvisibility
-                refFig.LayersColor = layerscolor
-                _Plan.ActiveDoc.UndoHistory.PopEnable()
+                Try
+                    refFig.LayersVisibility = layersvisibility
+                    refFig.LayersColor = layerscolor
+                Finally
+                    _Plan.ActiveDoc.UndoHistory.PopEnable()
+                End Try
                 Me._Plan._underXrefLayers = Nothing
                 _Plan.ActiveDoc.Redraw(True)
             Catch ex As Exception
