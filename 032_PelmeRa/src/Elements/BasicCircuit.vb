@@ -699,7 +699,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
 
                         End If
 
-                        If CType(_parent, Primitives.CircuitOM).TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
+                        If TypeOf _parent Is Primitives.CircuitOM AndAlso CType(_parent, Primitives.CircuitOM).TreeNode IsNot Nothing AndAlso CType(_parent, Primitives.CircuitOM).TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                             If CType(CType(_parent, Primitives.CircuitOM).TreeNode, DistributionBoard)._TransformerInverter Then
                                 loop_side_key = 1
                             End If
