@@ -378,7 +378,17 @@ Namespace Elements
                         End If
                     End With
                 End If
-                Internal.install_incomer_gemcreader(_dev, index, node.SPDSettings.Position)
+                If _lindex Is Nothing OrElse CInt(_lindex) < 0 Then
+                    Dim _spd_settings = node.SPDSettings
+                    If _spd_settings Is Nothing Then
+                        _spd_settings = New SPDSettings
+                        _spd_settings.Init(node.type, node.DC)
+                    End If
+                    Internal.install_incomer_gemcreader(_dev, index, _spd_settings.Position)
+                Else
+                    Dim idx As UInteger = _lindex
+                    Internal.install_external_device_at(_dev, index, idx, FeederSide.Two)
+                End If
             End If
             _handle_db_label_adjustments()
         End Sub
