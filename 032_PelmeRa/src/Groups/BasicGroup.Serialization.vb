@@ -379,6 +379,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
         Implements CircuitOM._obtain_clone_with_treenode
 
         Dim _root = _obtain_root_container()
+        If _root Is Nothing Then Return circuit.clone_with_treenode
         ' Clones are remembered in the root container, so a circuit reached twice in one copy gets
         ' the same clone both times.
         If _root._copied_circuits.ContainsKey(circuit) Then Return _root._copied_circuits(circuit)
@@ -413,7 +414,6 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
         If visited Is Nothing Then visited = New List(Of Object)
 
         If visited.Contains(Me) Then Return
-        visited.Add(Me)
 
         _add_group_coord_below_to_page(visited)
 
