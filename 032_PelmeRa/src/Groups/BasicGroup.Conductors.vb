@@ -162,7 +162,7 @@ Namespace Groups
             Dim ways As New List(Of WayInformation)
             For Each _node As Tree.TreeNode In nodes
                 Dim _spare As ElectricalOMCommon.element = TryCast(_node, ElectricalOMCommon.element)
-                If _spare.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Spare AndAlso _spare IsNot Nothing AndAlso Not DirectCast(_spare, ElectricalOMCommon.spare).OccupiedBySwitchboard Then
+                If _spare IsNot Nothing AndAlso _spare.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Spare AndAlso Not DirectCast(_spare, ElectricalOMCommon.spare).OccupiedBySwitchboard Then
                     Dim valid As Boolean = True
                     If _three_phase Then
                         valid = False
