@@ -92,7 +92,6 @@ Namespace Groups
         ''' </summary>
         Public Sub New(ByVal cp As Container(Of T))
             Me.New(cp.Length)
-            _connect_handlers()
         End Sub
 
         ''' <summary>
@@ -127,6 +126,7 @@ Namespace Groups
                                                          Return x IsNot Nothing
                                                      End Function).Count
             End If
+            _connect_handlers()
         End Sub
 
         Public Overrides Sub InitializeFrom(ByVal cp As Groups.BasicContainer(Of T))
