@@ -441,7 +441,12 @@ Namespace Groups
 			End If
 			'just make sure there are nothing in the last modules before shifting
 
-			If (_store(_store_length - 1) IsNot Nothing) Or (_store(_half_length - 1) IsNot Nothing) Then _resize(_store_length + 2)
+			If (_store(_store_length - 1) IsNot Nothing) Or (_store(_half_length - 1) IsNot Nothing) Then
+				_resize(_store_length + 2)
+				_half_length = HalfLength()
+				_store_length = _store.Length
+				second_half_index = first_half_index + _half_length
+			End If
 
 			' Cast the minus 1.
 			If _half_length > 0 Then _half_length -= 1 ' Cuse UInteger
