@@ -85,7 +85,7 @@ Public Class ExtendedList
     Public Sub _deserialization_handler(obj As BaseShape)
         _deserialized_count += 1
         RemoveHandler obj.ShapeDeserialized, AddressOf _deserialization_handler
-        _prepared = True
+        _prepared = _deserialized_count >= _number_of_shapes
         RaiseEvent Deserialized(Me)
     End Sub
 
@@ -95,7 +95,7 @@ Public Class ExtendedList
 
     <OnDeserializing>
     Public Sub _on_deserializing_callback(context As StreamingContext)
-        _prepared = True
+        _prepared = False
         _number_of_shapes = 0
         _deserialized_count = 0
     End Sub
@@ -107,7 +107,7 @@ Public Class ExtendedList
             _number_of_shapes += 1
             AddHandler [single].ShapeDeserialized, AddressOf _deserialization_handler
         Next
-        _prepared = True
+        _prepared = _deserialized_count >= _number_of_shapes
         RaiseEvent Deserialized(Me)
     End Sub
 #End Region
