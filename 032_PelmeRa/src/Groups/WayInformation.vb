@@ -40,13 +40,16 @@ Public Class WayInformation
         Return _way_string.ToString & "." & ElectricalOMCommon.element._string_from_phase(Phase.THREEPHASE)
     End Function
     Public Overrides Function ToString() As String
-        ' Adding at the end outranks a spare; with neither set the text is empty.
+        ' Adding at the end outranks a spare; with neither set the way and phase are shown.
         If _end_swb Then
             Return "Add to end"
         ElseIf _spare IsNot Nothing Then
             Return _spare.Text
         End If
-        Return ""
+        If _single_ph Then
+            Return _single_phase_string(_index.ToString)
+        End If
+        Return _three_phase_string(_index.ToString)
     End Function
 
 End Class
