@@ -141,6 +141,9 @@ Namespace Groups
             If _store(pz - 1) Is Nothing And _store(pz - 2) Is Nothing And _store(pz - 3) Is Nothing And _store(hlf - 1) Is Nothing And _store(hlf - 2) Is Nothing And _store(hlf - 3) Is Nothing Then
             Else
                 Me._resize(CUInt(pz + 6))
+                hlf = HalfLength()
+                pz = _store.Length
+                index_second = index_first + hlf
             End If
 
 
