@@ -74,7 +74,10 @@ Namespace Groups
             Me.ManagedSwitchboards.RemoveAt(index)
             ' With _treat_orderings False, groups below the removed board stay in the root
             ' container.
-            If _treat_orderings Then _obtain_root_container()._remove_group_all_below(o1)
+            If _treat_orderings Then
+                Dim ro As RootContainer = _obtain_root_container()
+                If ro IsNot Nothing Then ro._remove_group_all_below(o1)
+            End If
             If Not DisablePostAddRemoveSwitchboardOperation Then Me._post_add_remove_switchboard_op()
 
         End Sub
@@ -390,8 +393,6 @@ Namespace Groups
                     ' board gets the new description.
                     If ssw.ActiveSwitchboard Is s.ActiveSwitchboard Then
                         Dim _pindex As UInt32 = pi._index
-                        ' The index is unsigned, so this only skips position 0.
-                        If _pindex <= 0 Then Continue For
                         Dim _eindex As UInt32 = _internal_index(_pindex)
                         Dim _eside As FeederSide = _side(_pindex)
                         Dim ss As String = e._PlanPrefix
