@@ -159,7 +159,7 @@ Public Class LayersItem
 
     Public Sub _set_label(_str As String)
         Try
-            Dim _fields = _str.Split("#@@#")
+            Dim _fields = _str.Split(New String() {"#@@#"}, StringSplitOptions.None)
             _label = _fields(0)
             ' Four fields fill label, drawing, sheet and ref. Three fields leave ref alone, and
             ' two set only the label. Five or more take the drawing from index 2 and the sheet
