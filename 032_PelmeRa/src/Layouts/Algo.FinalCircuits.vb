@@ -159,7 +159,7 @@ Namespace Layouts
 
                 ' Alignment runs over every filtered circuit, so laying out one circuit realigns
                 ' all its siblings.
-                _AlignFinalCircuits(_final_circuits, _source, FeederSide.One)
+                _AlignFinalCircuits(_final_circuits, _source, _side)
 
             End Sub
 
