@@ -99,6 +99,7 @@ Namespace Layouts
                                 ' protects lsDyn.Last, since both lists grow together.
                                 If lsNewWay.Count > 0 Then
                                     lsDyn.Last.x += Secondary.ProjectX(pX) : lsDyn.Last.y += Secondary.ProjectY(pX)
+                                    relmid.x += Secondary.ProjectX(pX) : relmid.y += Secondary.ProjectY(pX)
                                     dyn.x += Secondary.ProjectX(pX) : dyn.y += Secondary.ProjectY(pX)
                                 End If
 
@@ -108,6 +109,7 @@ Namespace Layouts
                                 Else
                                     If lsNewWay.Count > 0 Then
                                         lsDyn.Last.x += Secondary.ProjectX(pX) : lsDyn.Last.y += Secondary.ProjectY(pX)
+                                        relmid.x += Secondary.ProjectX(pX) : relmid.y += Secondary.ProjectY(pX)
                                     End If
                                 End If
 
@@ -117,6 +119,7 @@ Namespace Layouts
                                 Else
                                     If lsNewWay.Count > 0 Then
                                         lsDyn.Last.x += Secondary.ProjectX(pX) : lsDyn.Last.y += Secondary.ProjectY(pX)
+                                        relmid.x += Secondary.ProjectX(pX) : relmid.y += Secondary.ProjectY(pX)
                                     End If
                                 End If
 
