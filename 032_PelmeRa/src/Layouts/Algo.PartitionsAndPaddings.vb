@@ -207,6 +207,7 @@ Namespace Layouts
                         _sl = _d1._effective_same_direction
                     Else
                         _te = _d1._terminal
+                        _sl = _d1._same_direction
                     End If
                     Return _same_partition_internal(_te, _d2._way, _sign_x_y, _sl, _pad_partitions, _for_switchboards)
                 End If
