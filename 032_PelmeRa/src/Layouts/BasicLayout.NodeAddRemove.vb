@@ -92,8 +92,8 @@ Namespace Layouts
             Dim is_extension = Helper._is_extension(circuit)
             ' These flags are read from root before _remove_group_all_below runs. Read after it,
             ' the root entries would no longer be there to answer.
-            Dim is_coupled As Boolean = root._contains_key(circuit) OrElse (Not layout Is Nothing AndAlso layout.Untethered)
-            Dim is_tethered As Boolean = root._contains_key(jb_circuit)
+            Dim is_coupled As Boolean = (Not root Is Nothing AndAlso root._contains_key(circuit)) OrElse (Not layout Is Nothing AndAlso layout.Untethered)
+            Dim is_tethered As Boolean = Not root Is Nothing AndAlso root._contains_key(jb_circuit)
             Dim is_paging = is_coupled OrElse is_tethered
             Dim was_undo_active = circuit._undo_active
             c_node.RemoveWithCircuit()
@@ -120,7 +120,7 @@ Namespace Layouts
                 If i < jb_ly.ListSwitchboards.Length Then c_list_switchboards(i) = jb_ly.ListSwitchboards.ActualStore(i)
                 If i < jb_ly.ListAllSwitchboards.Length Then c_list_all_switchboards(i) = jb_ly.ListAllSwitchboards.ActualStore(i)
             Next
-            root._remove_group_all_below(jb_ly)
+            root?._remove_group_all_below(jb_ly)
             If is_extension Then
                 jb_ly.Internal._remove_extension_at(jb_ly._internal_index(0), jb_ly._side(0))
             End If
@@ -317,6 +317,7 @@ Namespace Layouts
                             Me._general_initialization(c, node, index)
                             t.EnableUpdate(upd)
                             t.EnableRegrow(lid2)
+                            t.EnableLayoutHandlerAfter(hid2)
                             c._general_label(DirectCast(node, element).getDescriptionForSchematic(False, False))
                             Me.EnableLayout(lid)
                             Me._SendForInitialLayout(c, index)
