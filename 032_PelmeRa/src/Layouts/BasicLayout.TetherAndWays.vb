@@ -105,6 +105,8 @@ Namespace Layouts
                         End If
                     End If
                 Next
+                Me.EnableLayoutHandlerAfter(g2)
+                AfterModification()
                 _tethering_distribution_circuits = False
             End If
         End Sub
