@@ -137,7 +137,11 @@ Namespace Layouts
         Public Overrides Sub _mirror(ByVal _cp As Primitives.ComparableBaseOM)
             MyBase._mirror(_cp)
             Dim cp As BasicLayout(Of SourceType) = _cp
-            Me._prelayout_handler_after = cp._prelayout_handler_after
+            If cp._prelayout_handler_after IsNot Nothing AndAlso cp._prelayout_handler_after.Target Is cp Then
+                _apply_relayout_handler_after()
+            Else
+                Me._prelayout_handler_after = cp._prelayout_handler_after
+            End If
             Me._way_width = cp._way_width
             Me._final_circuit_standard_breadth = cp._final_circuit_standard_breadth
             Me.pX = cp.pX
