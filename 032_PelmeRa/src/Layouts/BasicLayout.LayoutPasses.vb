@@ -198,7 +198,7 @@ Namespace Layouts
                 If Me.Rearrangement Then
                     Me.Rearrangement = False
                     Dim id As Guid = Me.ForceLayout
-                    Me.RunLayoutPass(False)
+                    Me.RunLayoutPass(False, _do_clean_up:=False)
                     DisableForceLayout(id)
                 End If
                 If _do_clean_up Then
