@@ -43,10 +43,10 @@ Namespace Layouts
 
             Public Function CompareAscending(ByVal first As gPoint, ByVal second As gPoint) As Integer
                 Dim firstValue, secondValue As Double
-                ' Absolute values make a direction and its opposite give the same order, e.g.
-                ' direction (0.6, -0.8) maps point (10, 5) to 10*0.6 + 5*0.8 = 10.
-                firstValue = first.x * Math.Abs(DirectionX) + first.y * Math.Abs(DirectionY)
-                secondValue = second.x * Math.Abs(DirectionX) + second.y * Math.Abs(DirectionY)
+                ' The signed projection orders points along the direction, e.g.
+                ' direction (0.6, -0.8) maps point (10, 5) to 10*0.6 - 5*0.8 = 2.
+                firstValue = first.x * DirectionX + first.y * DirectionY
+                secondValue = second.x * DirectionX + second.y * DirectionY
                 If firstValue > secondValue Then
                     Return 1
                 End If
@@ -64,8 +64,8 @@ Namespace Layouts
             ''' </summary>
             Public Function CompareDescending(ByVal first As gPoint, ByVal second As gPoint) As Integer
                 Dim firstValue, secondValue As Double
-                firstValue = first.x * Math.Abs(DirectionX) + first.y * Math.Abs(DirectionY)
-                secondValue = second.x * Math.Abs(DirectionX) + second.y * Math.Abs(DirectionY)
+                firstValue = first.x * DirectionX + first.y * DirectionY
+                secondValue = second.x * DirectionX + second.y * DirectionY
                 If firstValue < secondValue Then
                     Return 1
                 End If
