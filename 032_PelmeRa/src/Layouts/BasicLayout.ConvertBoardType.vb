@@ -224,7 +224,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
 
             Dim conductorPoints = _conductor_points(_incoming_conductor(cir, c))
 
-            If Not conductorPoints Is Nothing Then
+            If Not conductorPoints Is Nothing AndAlso conductorPoints.Count > 0 Then
                 conductorPointsMap(cir) = conductorPoints
             End If
 
@@ -242,7 +242,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
 
                 Dim conductorPoints = _conductor_points(_incoming_conductor(swc, c))
 
-                If Not conductorPoints Is Nothing Then
+                If Not conductorPoints Is Nothing AndAlso conductorPoints.Count > 0 Then
                     conductorPointsMap(swc) = conductorPoints
                 End If
 
