@@ -131,6 +131,7 @@ Namespace Layouts
 				Return _final_circuit_standard_breadth
 			End Get
 			Set(value As Double)
+				_check_undo()
 				_final_circuit_standard_breadth = value
 			End Set
 		End Property
