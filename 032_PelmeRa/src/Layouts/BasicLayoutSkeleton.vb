@@ -40,16 +40,19 @@ Namespace Layouts
             If _single_phase Then
                 Internal._restore_way_for_presentation(_internal_index, _position._side)
             Else
-                ' Only the ways of the phases in use are restored, by their offset from the base
-                ' index. For example, with index 6, L2_L3 restores ways 7 and 8 and L3_L1 restores
-                ' ways 6 and 8.
+                ' All three ways are restored, by their offset from the base index, since all
+                ' three are prepared whatever phase pair is used. For example, with index 6, L2_L3
+                ' restores ways 6, 7 and 8.
                 If _phase = ElectricalOMCommon.Elements.Phase.L1_L2 Then
                     Internal._restore_way_for_presentation(_internal_index, _position._side)
                     Internal._restore_way_for_presentation(_internal_index + 1, _position._side)
+                    Internal._restore_way_for_presentation(_internal_index + 2, _position._side)
                 ElseIf _phase = ElectricalOMCommon.Elements.Phase.L3_L1 Then
                     Internal._restore_way_for_presentation(_internal_index, _position._side)
+                    Internal._restore_way_for_presentation(_internal_index + 1, _position._side)
                     Internal._restore_way_for_presentation(_internal_index + 2, _position._side)
                 ElseIf _phase = ElectricalOMCommon.Elements.Phase.L2_L3 Then
+                    Internal._restore_way_for_presentation(_internal_index, _position._side)
                     Internal._restore_way_for_presentation(_internal_index + 1, _position._side)
                     Internal._restore_way_for_presentation(_internal_index + 2, _position._side)
                 ElseIf _phase = ElectricalOMCommon.Elements.Phase.THREE_PHASE Then
