@@ -42,7 +42,7 @@ Namespace Layouts
         ''' </remarks>
         Public Overrides Function AddInternal(ByVal where As PrimitivesOM.CircuitOM) As UInt32
             _check_undo()
-            MyBase.AddInternal(where)
+            Dim _result As UInt32 = MyBase.AddInternal(where)
             ' Terminal and preparation are skipped while copying, but the initial layout
             ' always runs.
             If Not Copying Then
@@ -51,6 +51,7 @@ Namespace Layouts
             End If
 
             _SendForInitialLayout(where)
+            Return _result
         End Function
 
         ''' <summary>
@@ -208,7 +209,7 @@ Namespace Layouts
 
         Public Sub _CutNoLayout(where As PrimitivesOM.CircuitOM, index As UInt32) Implements PrimitivesOM.LayoutOM._CutNoLayout
             _check_undo()
-            MyBase.CutInternal(where)
+            MyBase.CutInternal(where, index)
         End Sub
 
         Public Property _Origin As gPoint Implements PrimitivesOM.LayoutOM._Origin
