@@ -90,6 +90,7 @@ Namespace Layouts
                     If Not _should_appear_in_presentation_mode(_circuit) Then
                         _hide_position_for_presentation(_position)
                         _circuit._hidden_for_presentation_mode = True
+                        If Not _single_ph Then _index += 2
                     Else
                         If Not _single_ph Then
                             ' A visible multi-phase circuit takes three positions, so its two
