@@ -199,7 +199,7 @@ Namespace Layouts
                     Dim _cb_step As UInt32 = _n
                     ' Downstream indexes at or above the old side-2 base shift by 2n, matching the
                     ' move above. Example: n=4 sends index 30 to 38.
-                    _downstream_change_of_index(Function(_i As UInt32) If(_i >= _cb_min AndAlso _i >= _cb_threshold, _i + 2UI * _cb_step, _i))
+                    _downstream_change_of_index(Function(_i As UInt32) If(_i >= _cb_threshold, _i + 2UI * _cb_step, If(_i >= _cb_min, _i + _cb_step, _i)))
                 End If
                 'Grow the device containers of both sides to the new tap pair count
                 _tap_pairs += 1
@@ -395,7 +395,7 @@ Namespace Layouts
             Me._length = cp._length
             Me._orientation = cp._orientation
             Me._original_orientation = cp._original_orientation
-            _apply_orientation_function(_orientation)
+            _apply_orientation_function(_original_orientation)
             Me._force_side_two = cp._force_side_two
             Me._hiding_section_length = cp._hiding_section_length
             Me._tap_pairs = cp._tap_pairs
