@@ -383,7 +383,7 @@ Namespace Layouts
           If _side = VDFTypes.FeederSide.Two Then
             _position = HalfLength()
           End If
-          _PageInternal(0, DirectCast(_tag, CircuitOM), _position, VDFTypes.FeederSide.Two)
+          _PageInternal(0, DirectCast(_tag, CircuitOM), _position, _side)
         End If
       End If
       ' Layout is re-enabled with the caller's guid and run once for both nodes.
