@@ -111,9 +111,9 @@ Namespace Layouts
         Protected Sub _apply_orientation_function(_orientation As Primitives.TrunkOrientation)
             Select Case _orientation
                 Case Primitives.TrunkOrientation.BottomToTop
-                    _func = AddressOf ExtendSelfBottom
-                Case Primitives.TrunkOrientation.TopToBottom
                     _func = AddressOf ExtendSelfTop
+                Case Primitives.TrunkOrientation.TopToBottom
+                    _func = AddressOf ExtendSelfBottom
                 Case Primitives.TrunkOrientation.LeftToRight
                     _func = AddressOf ExtendSelfRight
                 Case Primitives.TrunkOrientation.RightToLeft
