@@ -28,10 +28,11 @@ Partial Public Class DynamicExtendedSourceToGroup(Of SourceType As {Class, New, 
         _reset_switchboards_indexes(True)
     End Sub
     ''' <summary>
-    ''' Shifting is allowed only while the circuit add and remove handler is enabled.
+    ''' Shifting is allowed only while the circuit add and remove handler is enabled and no
+    ''' disable token is held.
     ''' </summary>
     Protected Function _can_shift_down() As Boolean
-        Return Not _disable_circuit_add_remove_handler
+        Return Not _disable_circuit_add_remove_handler AndAlso _disable_shift_down_guid Is Nothing
     End Function
 
     ''' <summary>
