@@ -524,7 +524,7 @@ Namespace Layouts
             Dim _kind As String = node.GetType.ToString.Split(".").Last
 
             If node.ExtendedTag IsNot Nothing Then
-                Dim _tag As Object = node.Tag
+                Dim _tag As Object = node.ExtendedTag
                 Dim _extension As SwitchBoardOM = TryCast(_tag, SwitchBoardOM)
                 Dim _idx As UInt32 = Me._find_real_index_from_node_index(node, Me.TreeNode)
                 Call Me._apply_phase(node.ExtendedTag, node)
