@@ -22,8 +22,7 @@ Partial Public Class main
                 ' This finds a run of three free spares that starts on a Sienna (L1) spare. cb
                 ' keeps the index of that L1 spare. A later Sienna spare restarts the run at 1. A
                 ' non-L1 free spare extends the run only after an L1 has started it. Any other
-                ' node resets it. Nodes whose names start with "RCD" are skipped without
-                ' resetting.
+                ' node resets it, and so does a node whose name starts with "RCD".
                 For Each tn As ElectricalOMCommon.Tree.TreeNode In Me.TreeView1.SelectedNode.Nodes
                     If Not tn.Name.StartsWith("RCD") Then
                         'then check for 3 free spares
@@ -40,6 +39,8 @@ Partial Public Class main
                         If cc = 3 Then
                             Exit For
                         End If
+                    Else
+                        cc = 0
                     End If
                 Next
                 If Me.TreeView1.SelectedNode.TreeNodeType = TreeNode.EnumTreeNodeType.name Then
