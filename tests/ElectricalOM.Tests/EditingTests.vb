@@ -455,4 +455,45 @@ Public Class EditingTests
             End Sub)
     End Sub
 
+    ''' <summary>A three-phase circuit asked for on an L1 way whose next way holds a circuit: no way is free, and that circuit stays.</summary>
+    <Fact>
+    Public Sub ThreePhaseCircuitOnAWayBeforeACircuitKeepsThatCircuit()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                Dim way = board.Nodes.OfType(Of spare)().First(Function(w) w.Color = Color.Sienna)
+                Dim index = way.Index
+                project.TreeView1.SelectedNode = board.Nodes(index + 1)
+                Click(project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
+                Dim circuit = board.Nodes(index + 1)
+                Assert.IsNotType(Of spare)(circuit)
+                project.TreeView1.SelectedNode = way
+                Click(project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
+                Assert.Contains(texts, Function(t) t.Contains("No available way found"))
+                Assert.Same(circuit, board.Nodes(index + 1))
+            End Sub)
+    End Sub
+
+    ''' <summary>A cable renamed to the cable ID another circuit already has: the edit counts as a clash.</summary>
+    <Fact>
+    Public Sub CableRenamedToAnIDInUseClashes()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Invoke(project.Options, "EnsureDuplicateCableIDsControls")
+                Ctl(Of CheckBox)(project.Options, "CheckBoxDuplicateCableIDs").Checked = True
+                net.ThreePhase._CableID = "C1"
+                net.SinglePhase._CableID = "C1"
+                Dim editType = ProgramType("main+CableIDEdit")
+                Dim edits = CType(Activator.CreateInstance(GetType(List(Of )).MakeGenericType(editType)), IList)
+                edits.Add(Activator.CreateInstance(editType, net.SinglePhase, "C2"))
+                Assert.True(CBool(Invoke(project, "CableIDEditChangesClashes", edits, False)))
+            End Sub)
+    End Sub
+
 End Class
