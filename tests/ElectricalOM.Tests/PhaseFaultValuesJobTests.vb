@@ -129,4 +129,25 @@ Public Class PhaseFaultValuesJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A three-phase board under a board: its loop reactance where its cable starts takes the
+    ''' upper board's cable out and back, as its loop resistance does.
+    ''' </summary>
+    <Fact>
+    Public Sub ThreePhaseBoardsLoopReactanceTakesTheUpperCableTwice()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim board = CType(net.ThreePhase.Parent, db)
+                board.s1 = 95
+                net.Project.TreeView1.SelectedNode = board
+                Click(net.Project, "TPNToolStripMenuItem_Click", "TPNToolStripMenuItem", texts)
+                Dim child = board.Nodes.OfType(Of db)().Single()
+                Recalculate(net, texts)
+                Assert.True(board.eff_X1 > 0, CStr(board.eff_X1))
+                Assert.Equal(board.Xe_circuit + 2 * board.eff_X1, child.Xe_circuit, 9)
+            End Sub)
+    End Sub
+
 End Class
