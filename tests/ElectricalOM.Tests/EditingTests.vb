@@ -496,4 +496,24 @@ Public Class EditingTests
             End Sub)
     End Sub
 
+    ''' <summary>Surge protection on a picked L1 spare whose next way holds a circuit: no three free ways, so the circuit stays.</summary>
+    <Fact>
+    Public Sub SpdOnASpareFollowedByACircuitKeepsTheCircuit()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                project.TreeView1.SelectedNode = board.Nodes(5)
+                Click(project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
+                Dim circuit = Assert.IsType(Of element)(board.Nodes(5))
+                project.TreeView1.SelectedNode = board.Nodes(4)
+                Click(project, "ToolStripMenuItemSPD_Click", "ToolStripMenuItemSPD", texts)
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+                Assert.Same(circuit, board.Nodes(5))
+                Assert.IsType(Of spare)(board.Nodes(4))
+            End Sub)
+    End Sub
+
 End Class

@@ -151,4 +151,23 @@ Public Class FileErrorJobTests
             End Sub)
     End Sub
 
+    ''' <summary>Save of a project whose file name has an upper-case extension: that file is written, under its own name.</summary>
+    <Fact>
+    Public Sub SaveKeepsAnUpperCaseExtension()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim project As Global.ElectricalOM.main = Nothing
+                texts.AddRange(Answering(Of Form)(Sub() project = Registered.OpenProject(), Nothing))
+                texts.AddRange(Answering(Of Form)(Sub() Registered.InsertSupply(project), Nothing))
+                Dim window = CType(project.MdiParent, Global.ElectricalOM.mainform)
+                Dim path = IO.Path.Combine(NewFolder(), "Upper.EOM")
+                project.FILENAME_PATH = path
+                texts.AddRange(Answering(Of Form)(Sub() window.save(False, Nothing), Nothing))
+                NoErrors(texts)
+                Assert.Equal(path, project.FILENAME_PATH)
+                Assert.True(IO.File.Exists(path), String.Join(vbLf, texts))
+            End Sub)
+    End Sub
+
 End Class
