@@ -265,6 +265,7 @@ Partial Public Class LayersTree
         Catch ex As Exception
 
         End Try
+        frmcol.Dispose()
         If res = Windows.Forms.DialogResult.OK Then
 
 
@@ -440,6 +441,7 @@ Partial Public Class LayersTree
         Catch ex As Exception
 
         End Try
+        frmcol.Dispose()
         If res = Windows.Forms.DialogResult.OK Then
 
             ' The button shows the picked colour even if storing it below fails.
