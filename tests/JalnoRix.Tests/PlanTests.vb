@@ -160,4 +160,28 @@ Partial Public Class PlanTests
                 End Try
             End Sub)
     End Sub
+    ' The page legend totals the length of the page's wires under each item code they carry.
+    <Fact>
+    Public Sub PageLegendTotalsTheWiresItemCodes()
+        Ui.Run(
+            Sub()
+                Using host As New Form With {.Width = 1100, .Height = 750}
+                    Dim p = NewPlan(host)
+                    Dim doc = p.ActiveDoc
+                    Dim pts As New gPoints From {New gPoint(0, 0), New gPoint(4, 0)}
+                    Dim wire = p.WiringProperties.getWire(New vdInsert(doc), New vdMText(doc, "", New gPoint, 0.1), New vdPolyline(doc, pts), Nothing)
+                    wire.Layer = doc.ActiveLayer
+                    wire.ItemCodes = New MiviTro.Professional.vdCollections.StringArray({"CABLE"})
+                    doc.Model.Entities.AddItem(wire)
+
+                    ' A legend already on the page, refreshed.
+                    Dim legend As New SchematicContentFigure(doc) With {.Kind = "PlanLegend", .Source = "page|counts", .Layer = doc.ActiveLayer}
+                    doc.Model.Entities.AddItem(legend)
+                    p.RefreshPlanContent(legend)
+
+                    Dim texts = legend.Content.OfType(Of vdMText)().Select(Function(t) t.TextString).ToList()
+                    Assert.Contains("CABLEx" & Math.Round(wire.Length, 1) & "m", texts)
+                End Using
+            End Sub)
+    End Sub
 End Class
