@@ -348,6 +348,23 @@ Partial Public Class PlanTests
             End Sub)
     End Sub
 
+    ' A renamed electrical page keeps the labels its name was made with: its floor's, then its own.
+    <Fact>
+    Public Sub RenamedElectricalPageKeepsItsLabels()
+        Ui.Run(
+            Sub()
+                Using host As New Form With {.Width = 1100, .Height = 750}
+                    Dim p = NewPlan(host)
+                    Dim page As vdLayer = p.LayersTree1.AddElectricalLayer(p.ActiveDoc.ActiveLayer.Name, New vdColor(Color.Red))
+                    Dim made = page.Name
+                    p.LayersTree1.RebuildTree()
+                    Dim node = p.LayersTree1.TreeView1.Nodes.Find(made, True).Single()
+                    p.LayersTree1.SetLayerName(node, "Lights")
+                    Assert.Equal(made.Replace(".Electrical", ".Lights"), page.Name)
+                End Using
+            End Sub)
+    End Sub
+
     Private Shared Iterator Function AllControls(parent As Control) As IEnumerable(Of Control)
         For Each c As Control In parent.Controls
             Yield c
