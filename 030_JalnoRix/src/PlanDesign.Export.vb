@@ -213,7 +213,7 @@ Partial Public Class PlanDesign
            ' an image are ignored.
            For Each img As MiviTro.Professional.vdPrimaries.vdImageDef In ExportDoc.Images
                Try
-                   If img.FileName = "C:\Users\someuser\AppData\Roaming\SampleCompany\ElectricalOM\ElectricalOM.png" Then
+                   If img.FileName = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "GARVAVIK Ltd", "ElectricalOM", "ElectricalOM.png") Then
                        img.Deleted = True
                        Exit For
                    End If
