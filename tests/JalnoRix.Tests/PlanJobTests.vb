@@ -373,4 +373,34 @@ Partial Public Class PlanTests
             Next
         Next
     End Function
+
+    ' Applying points hands the circuit the group's conduit length only; its length stays as the
+    ' circuit's editor loaded it.
+    <Fact>
+    Public Sub ApplyingPointsLeavesTheCircuitsLength()
+        Ui.Run(
+            Sub()
+                Using host As New Form With {.Width = 1100, .Height = 750}
+                    If Not Electrical2OMeditionFunctions.cables.ContainsKey(0) Then
+                        Electrical2OMeditionFunctions.cables(0) = New Hashtable From {{"short_description", "2C+E 2.5mm²"}, {"code", "TWINPVC70/M/Cu"}}
+                    End If
+                    Dim board As New db With {.Name = "DB_1", .Text = "DB1"}
+                    Dim lights As New element With {.Name = "ELEMENT_1", .Text = "Lights"}
+                    board.Nodes.Add(lights)
+                    Dim main As New TestMain With {.ActiveSupply = New Object, .SelectedTreeNode = lights}
+                    main.MultiThreadDbs.Add(board)
+                    Dim p = NewPlan(host, main:=main)
+                    AddSymbol(p.ActiveDoc, "Lamp", 50)
+                    Click(Find(Of Button)(p.scir, "ButtonLink"))
+                    Answering(Of Form)(Sub() p.DrawWiring(Run(p.ActiveDoc, 0, 0, 4, 0)), Sub(f) Return)
+                    p.ActiveDoc.Groups.FindName("ELEMENT_1").XProperties("ConduitLength") = 3.0
+                    Item(Of ToolStripButton)(p, "ToolStripButtonRefreshGroups").PerformClick()
+                    Item(Of DataGridView)(p, "DataGridViewGroups").Rows(0).Selected = True
+                    Item(Of ToolStripButton)(p, "ToolStripButtonApplyPoints").PerformClick()
+                    Assert.Equal("", main.FinalCircuitEditorForGrid.Saved.Single().Item2)
+                    Assert.Equal(3D, main.FinalCircuitEditorForGrid.NumericUpDown1.Value)
+                End Using
+            End Sub)
+    End Sub
+
 End Class
