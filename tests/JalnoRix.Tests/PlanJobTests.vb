@@ -403,4 +403,21 @@ Partial Public Class PlanTests
             End Sub)
     End Sub
 
+    ' Show text set to No on a space whose label was deleted gives it a new label, hidden.
+    <Fact>
+    Public Sub HidingTheTextOfASpaceWhoseLabelWasDeleted()
+        Ui.Run(
+            Sub()
+                Using host As New Form With {.Width = 1100, .Height = 750}
+                    Dim p = NewPlan(host)
+                    AddSpace(p.ActiveDoc, "Kitchen", 0, p.ActiveDoc.ActiveLayer)
+                    Dim space As New SpaceFigure(p.ActiveDoc.Model.Entities.OfType(Of vdPolyline)().Last())
+                    Dim deleted = space.SpaceMText
+                    deleted.Deleted = True
+                    space.ShowText = False
+                    Assert.NotSame(deleted, space.SpaceMText)
+                    Assert.False(space.ShowText)
+                End Using
+            End Sub)
+    End Sub
 End Class
