@@ -316,6 +316,7 @@ Partial Public Class PlanDesign
                 file.ToLower.EndsWith(".dgn") Or
                 file.ToLower.EndsWith(".png") Or
                 file.ToLower.EndsWith(".jpg") Or
+                file.ToLower.EndsWith(".jpeg") Or
                 file.ToLower.EndsWith(".bmp") Then
                     ActiveDoc.ActionRemoveAll(True)
                     _DrawingCommands.InsertDwgDxf(file, 1.0)
