@@ -177,8 +177,8 @@ Public Class WireCodesConverter
                 Return value
             Catch ex As System.Exception
 
-                ' Any exception returns Nothing rather than the incoming value.
-                Return Nothing
+                ' Any exception returns the value as it stands, so the property is not cleared.
+                Return value
             End Try
         End Function
     End Class
