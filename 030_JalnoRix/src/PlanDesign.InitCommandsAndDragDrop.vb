@@ -112,11 +112,11 @@ Partial Public Class PlanDesign
                                     ReloadXrefs = True
                                 End If
                             Else
-                                ' The comparison ignores case. The Contains check on SupportPath
-                                ' keeps the path from being appended again on later loads.
+                                ' The comparison ignores case. The check on SupportPath keeps
+                                ' the folder from being appended again on later loads.
                                 If RefFig.insert.Block.ExternalReferencePath.ToLower <> path.ToLower Then
-                                    If Not ActiveDoc.SupportPath.Contains(path) Then
-                                        ActiveDoc.SupportPath &= ";" & path
+                                    If Array.IndexOf(ActiveDoc.SupportPath.Split(";"c), System.IO.Path.GetDirectoryName(path)) < 0 Then
+                                        ActiveDoc.SupportPath &= ";" & System.IO.Path.GetDirectoryName(path)
                                     End If
                                     RefFig.insert.Block.ExternalReferencePath = path
                                     RefFig.insert.Block.IsXrefUnloaded = False
