@@ -33,4 +33,17 @@ Public Class PageTests
                 Assert.Equal({page, CType(first.Tag, MiviTro.Professional.vdPrimaries.vdLayer)}, root._layers_items_dictionary.Keys.ToArray())
             End Sub)
     End Sub
+
+    ''' <summary>A page label with all four parts, as the page properties write it, gives the pages box its reference too.</summary>
+    <Fact>
+    Sub PageReferenceIsListed()
+        Ui.Run(
+            Sub()
+                Dim host As New TestMain
+                Dim root = host.Open()
+                Dim page = root._create_drafting_page("Notes#@@#D-7#@@#2#@@#R1")
+                Dim item = host.Layers.Items.Cast(Of LayersItem)().Single(Function(i) i.Tag Is page)
+                Assert.Equal(("Notes", "D-7", "2", "R1"), (item._label, item._drawingNo, item._sheetNo, item._ref))
+            End Sub)
+    End Sub
 End Class
