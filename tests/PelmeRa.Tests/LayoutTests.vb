@@ -26,4 +26,21 @@ Public Class LayoutTests
                 Next
             End Sub)
     End Sub
+
+    ''' <summary>Tethering a board's distribution circuits hands its after-layout handling back: another step can take and release it.</summary>
+    <Fact>
+    Sub TetheringReleasesTheAfterLayoutHandling()
+        Ui.Run(
+            Sub()
+                Dim host As New TestMain
+                Dim root = host.Open()
+                Dim board As db = Nothing
+                SchematicJobTests.BuildNetwork(root, board)
+                Dim layout = CType(board.ExtendedTag, Primitives.LayoutOM)
+                layout._tether_distribution_circuits()
+                Dim token = layout.DisableLayoutHandlerAfter()
+                Assert.NotEqual(Guid.Empty, token)
+                layout.EnableLayoutHandlerAfter(token)
+            End Sub)
+    End Sub
 End Class
