@@ -30,6 +30,7 @@ Namespace Layouts
             ' the result stays at or above 1.5, for example 4 + (-2.5) = 1.5 passes but 4 + (-3)
             ' is ignored.
             If _final_circuit_standard_breadth + extra_breadth >= 1.5 Then
+                _check_undo()
                 _final_circuit_standard_breadth += extra_breadth
                 ' Way width moves by a third of the breadth change, rounded to two decimals:
                 ' extra_breadth 1 gives breadth 4 to 5 and way width 1.5 to 1.83.
