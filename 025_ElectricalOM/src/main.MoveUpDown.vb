@@ -195,7 +195,7 @@ Partial Public Class main
             Exit Sub
         End If
 
-        If TreeView1.SelectedNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.element AndAlso CType(TreeView1.SelectedNode.Parent, ElectricalOMCommon.db).isSwitchboard Then
+        If TreeView1.SelectedNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.element AndAlso TypeOf TreeView1.SelectedNode.Parent Is ElectricalOMCommon.db AndAlso CType(TreeView1.SelectedNode.Parent, ElectricalOMCommon.db).isSwitchboard Then
             If (TreeView1.SelectedNode.Index >= (TreeView1.SelectedNode.Parent.Nodes.Count - 1)) Then Exit Sub
 
             Functions._MainForm.e_targetnode = TreeView1.SelectedNode.Parent.Nodes(TreeView1.SelectedNode.Index + 1)
