@@ -30,9 +30,9 @@ Partial Public Class main
 		If is_from_edb_menu = False AndAlso
 		  TreeView1.SelectedNode.TreeNodeType = 2 Then
 			' Looks for three consecutive free spare ways whose first is the L1 way (Sienna).
-			' RCD children are skipped without breaking a run.
+			' An RCD child breaks a run, since the three ways are removed as a block.
 			For Each start As Tree.TreeNode In TreeView1.SelectedNode.Nodes
-				If start.Name.StartsWith("RCD") Then Continue For
+				If start.Name.StartsWith("RCD") Then failed_ind = 0 : Continue For
 
 				' An occupied spare or any other node resets the run. Another L1 spare
 				' restarts it at 1.

@@ -28,10 +28,10 @@ Partial Public Class main
                     ' Looks for three free spare ways in a row that start at an L1 (Sienna) spare.
                     ' A Sienna spare restarts the run at 1 and records its index. Each following
                     ' free non-Sienna spare extends the run, and any other node resets it to 0.
-                    ' Nodes named "RCD..." are skipped without breaking the run. Example: spares
-                    ' at indexes 4, 5 and 6 give counts 3 and index 4.
+                    ' Nodes named "RCD..." break the run too, since the three ways are removed as a
+                    ' block. Example: spares at indexes 4, 5 and 6 give counts 3 and index 4.
                     For Each r As Tree.TreeNode In Me.TreeView1.SelectedNode.Nodes
-                        If r.Name.StartsWith("RCD") Then Continue For
+                        If r.Name.StartsWith("RCD") Then counts = 0 : Continue For
 
                         If r.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.ElConnector AndAlso TypeOf r Is spare AndAlso CType(r, spare).OccupiedBySwitchboard = False Then
                             If CType(r, spare).Color = Color.Sienna Then
