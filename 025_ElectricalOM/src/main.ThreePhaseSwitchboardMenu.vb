@@ -72,6 +72,18 @@ Partial Public Class main
                     End If
                     Exit Sub
                 End If
+                ' The two positions after the selected way must exist and be free spares.
+                Dim sel_group As Tree.TreeNode = Me.TreeView1.SelectedNode.Parent
+                For k As Integer = Me.TreeView1.SelectedNode.Index + 1 To Me.TreeView1.SelectedNode.Index + 2
+                    If k >= sel_group.Nodes.Count OrElse Not (sel_group.Nodes(k).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.ElConnector AndAlso TypeOf sel_group.Nodes(k) Is spare AndAlso CType(sel_group.Nodes(k), spare).OccupiedBySwitchboard = False) Then
+                        If lang = "_en" Then
+                            MessageBox.Show("No available way found" & vbNewLine & "Increase the number of ways", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                        Else
+                            MessageBox.Show("Δεν βρέθηκε ελεύθερη θέση." & vbNewLine & "Αυξήστε τις θέσεις του Πίνακα.", "Μήνυμα", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
+                        End If
+                        Exit Sub
+                    End If
+                Next
             End If
 
             ' A menu item carrying a Tag means "replace the selected item". The Tag then becomes
@@ -348,7 +360,7 @@ Partial Public Class main
 
                     SetDefaultDevice(InsertedelementIs, indexConnector, CParent)
                     ' The selected connector is the L1 spare checked above, and the two nodes
-                    ' after it are removed too, whatever they are.
+                    ' after it, checked above to be free spares, are removed too.
                     CParent.Nodes.RemoveAt(indexConnector)
                     CParent.Nodes.RemoveAt(indexConnector)
                     CParent.Nodes.RemoveAt(indexConnector)
