@@ -332,7 +332,7 @@ Partial Public Class main
 
         ' Only the incomer features this board has turned on are redrawn to match the new
         ' phase.
-        If EL.TreeNodeType = element.EnumTreeNodeType.db Then
+        If EL.TreeNodeType = element.EnumTreeNodeType.db AndAlso EL.Tag IsNot Nothing Then
             Dim elx = CType(EL, db)
             If elx.useIncomerSC Then
                 elx.Tag.Source.IncomerSCHandler()
