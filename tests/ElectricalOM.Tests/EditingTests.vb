@@ -516,4 +516,26 @@ Public Class EditingTests
             End Sub)
     End Sub
 
+    ''' <summary>PF correction on an L1 spare whose next way holds a circuit: refused, and the circuit keeps its way.</summary>
+    <Fact>
+    Public Sub PfCorrectionOnAnL1WayBeforeACircuitLeavesTheCircuit()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                project.TreeView1.SelectedNode = board.Nodes(5)
+                Click(project, "SinglePhElementToolStripMenuItem_Click", "SinglePhElementToolStripMenuItem", texts)
+                Dim circuit = Assert.IsType(Of element)(board.Nodes(5))
+                project.TreeView1.SelectedNode = board.Nodes(4)
+                Click(project, "ΠυκνωτήςToolStripMenuItem_Click", "PFCorrectionToolStripMenuItem", texts)
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+
+                Assert.Same(circuit, board.Nodes(5))
+                Assert.IsType(Of spare)(board.Nodes(4))
+                Assert.Contains(texts, Function(t) t.Contains("No available way found"))
+            End Sub)
+    End Sub
+
 End Class
