@@ -207,4 +207,24 @@ Public Class CableTablesJobTests
         Assert.True(CDbl(Invoke(functions, "getCableFactorForTranking", 120.0, 70.0)) > CDbl(Invoke(functions, "getCableFactorForTranking", 95.0, 70.0)))
     End Sub
 
+    ''' <summary>
+    ''' A single-phase circuit on single-core PILC cable in ducts in the ground (V22_1, table 22/1/1),
+    ''' calculated at 70 mm²: its tabulated current is 250 A, between 205 A at 50 mm² and 300 A at 95 mm².
+    ''' </summary>
+    <Fact>
+    Public Sub PilcCableInDuctsTakesItsRatingAt70()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim circuit = net.SinglePhase
+                circuit.cable_code = "PILC/PVC_S_A"
+                circuit._MethodCode = "V22_1"
+                circuit.install_method_code = "22/1/1"
+                circuit.s1 = 70
+                texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                Assert.Equal(250, circuit.it)
+            End Sub)
+    End Sub
+
 End Class
