@@ -67,13 +67,13 @@ Partial Module PDimportFunctions
                 ' Picks the first size whose rating under Key1 is at least the imported rating, so
                 ' the list is assumed to rise. With ratings 100, 160, 250 and Rating 200, index 2
                 ' is chosen. If no rating is high enough, s1_index and s1 keep their earlier
-                ' values. s1 is always read from the "999/1/1" list, even when Key1 is "999/2/3".
+                ' values. s1 is read from the Key1 list, whose order differs from "999/1/1" at 1575.
                 For i As Integer = 0 To getTableOfCable(tableNumber)(Key1).count() - 1
 
                     If tables(tableNumber).Item(Key1 & "/" & tables(tableNumber).Item(Key1).item(i)) >= [iF] Then
 
                         el.s1_index = i
-                        el.s1 = tables(tableNumber)("999/1/1")(i)
+                        el.s1 = tables(tableNumber)(Key1)(i)
                         Exit For
                     End If
                 Next
