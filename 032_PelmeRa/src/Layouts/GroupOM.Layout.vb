@@ -193,7 +193,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, VDF_PRS.Fe
         Dim _upstream_contained = CBool(_this_root._contains_key(_upstream_circuit)) OrElse (_upstream_layout IsNot Nothing AndAlso _upstream_layout.Untethered)
         '  True if upstream circuit was contained before deletion
 
-        _points_from_for_jb(_conductor_points(_incoming_conductor(_upstream_circuit, Me)), _way_point_for_jb(Me, _upstream_index))
+        Dim _upstream_conductor_points = _points_from_for_jb(_conductor_points(_incoming_conductor(_upstream_circuit, Me)), _way_point_for_jb(Me, _upstream_index))
         ' Manual flag before occlusion of circuits.
         Dim _upstream_was_manual = _upstream_circuit.IsManualMode
         ' This is a copy taken before deletion. When the circuit is not contained, the new board
@@ -524,6 +524,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, VDF_PRS.Fe
             _align_below_for_jb(_upstream_circuit, _parent, If(_way_point_for_jb(_target, 0), _
                                                                New gPoint(_parent(False))))
         End If
+        _set_conductor_shape_for_jb(_parent, Me, _upstream_conductor_points)
         If _upstream_contained Then
             _target._PageCircuitInternal(_upstream_circuit)
         End If
