@@ -1624,13 +1624,13 @@ Namespace Layouts
         '------------------------------------------------------------------------------
         Protected Overridable Sub _prepare_distribution_circuits_for_change_to_number_of_levels()
             ' Acts once per recorded change, because the flag is set afterwards. Going from some
-            ' lower levels to none may tether. A former count of 0 untethers whatever the new
-            ' count is. A former value of -1 does neither.
+            ' lower levels to none may tether. A former count of 0 untethers when the new count
+            ' is above 0. A former value of -1 does neither.
             _check_undo()
             If Not _former_number_of_levels_invalid Then
                 If _former_number_of_levels > 0 And _number_of_levels = 0 Then
                     _possibly_tether_distribution_circuits()
-                ElseIf _former_number_of_levels = 0 Then
+                ElseIf _former_number_of_levels = 0 And _number_of_levels > 0 Then
                     _untether_distribution_circuits(True)
                 End If
             End If
