@@ -131,7 +131,7 @@ Namespace Layouts
             Me._check_to_remove_as_switch_board(pOM)
         End Sub
         Public Overrides Sub Cut(ByVal where As CircuitOM, Optional ByVal remove_devices As Boolean = True)
-            MyBase.Cut(where, True)
+            MyBase.Cut(where, remove_devices)
             Me._check_to_remove_as_switch_board(where)
         End Sub
         Public Overrides Sub _AddNode(ByVal node As Tree.TreeNode)
