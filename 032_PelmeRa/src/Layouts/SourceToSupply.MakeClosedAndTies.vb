@@ -163,7 +163,7 @@ Namespace Layouts
                 ' When the active board's single source has parallel partners, every other coupled
                 ' board whose supply lists p is closed onto it as well. Conductor drawing is
                 ' suppressed during that close and _closed is forced to True.
-                If TypeOf ActiveSwitchboard.Parent Is SingleSourceOM Then
+                If ActiveSwitchboard IsNot Nothing AndAlso TypeOf ActiveSwitchboard.Parent Is SingleSourceOM Then
                     Dim p As supply = ActiveSwitchboard.Parent.TreeNode
                     If p IsNot Nothing AndAlso (p.ParallelSourcesCount > 1 OrElse p.ParallelNonIndenticalSourcesCount > 1) Then
                         For Each item In allCoupled
