@@ -110,11 +110,13 @@ Namespace Layouts
                         End If
                     End If
                 End If
-                For n As Integer = 0 To n_devic - 1
-                    With _other_switchboard
-                        Internal._copy_devices_at(.Internal, _idx + n, n, FeederSide.Two, FeederSide.Two, True, False, False)
-                    End With
-                Next
+                If Not _idx = -1 Then
+                    For n As Integer = 0 To n_devic - 1
+                        With _other_switchboard
+                            Internal._copy_devices_at(.Internal, _idx + n, n, FeederSide.Two, FeederSide.Two, True, False, False)
+                        End With
+                    Next
+                End If
                 ' The switch copied at position 0 is dropped after copying.
                 Internal._find_and_remove_switch(0)
             End If
