@@ -366,7 +366,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
  Public Function FromIndex() As Integer Implements Primitives.SwitchBoardOM.FromIndex
   Dim result As Integer
   Dim position As Integer = _switchboards.IndexOf(Me)
-  If position >= 0 AndAlso position < _supplies_indices.Length Then
+  If position >= 0 AndAlso position < _supplies_indices.Length AndAlso _supplies_indices(position) IsNot Nothing Then
    result = CInt(_supplies_indices(position))
   Else
    result = -1
