@@ -597,10 +597,10 @@ Namespace Layouts
             Dim _active_db As  _
                 SourceToSupply(Of SourceType, ContainerType) = DirectCast(ActiveSwitchboard(), _
                                                                           SourceToSupply(Of SourceType, ContainerType))
-            ' This board's slot in the active board's list. If the board is absent, slot 0 is
-            ' overwritten.
+            ' This board's slot in the active board's list. If the board is absent, nothing is
+            ' changed.
             Dim _current_index As Integer = _active_db._switchboards.IndexOf(Me)
-            If (_current_index < 0) Then _current_index = 0
+            If (_current_index < 0) Then Exit Sub
             _active_db._supplies_indices(_current_index) = _index
         End Sub
 
