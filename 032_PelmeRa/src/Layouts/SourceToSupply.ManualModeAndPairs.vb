@@ -22,8 +22,11 @@ Namespace Layouts
                 _check_undo()
                 MyBase._redocument_figures()
                 For Each _supply As GroupOM In Supplies
-                    ' Only supplies that carry a Supply figure are restored here.
-                    If _supply.Supply IsNot Nothing Then
+                    ' A supply with no Supply figure is restored as a group. Otherwise only its
+                    ' Supply figure is restored.
+                    If _supply.Supply Is Nothing Then
+                        _restore_figure_internal(_supply)
+                    Else
                         _restore_figure_internal(_supply.Supply)
                     End If
                 Next
