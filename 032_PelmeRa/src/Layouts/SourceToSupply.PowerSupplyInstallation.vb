@@ -41,6 +41,8 @@ Namespace Layouts
                             ' In this branch the side comes only from this call. If it stays
                             ' Nothing, the supply below is indexed with Nothing.
                             _ext._upstream_index(_dummy_db, _dummy_int, _dummy_side)
+                        Else
+                            _dummy_side = _effective_supply._side(LayoutManagerFromIndex)
                         End If
                     ElseIf _effective_supply IsNot Nothing Then
                         _dummy_side = _effective_supply._side(LayoutManagerFromIndex)
