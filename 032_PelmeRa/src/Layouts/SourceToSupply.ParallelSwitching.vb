@@ -41,7 +41,7 @@ Namespace Layouts
                 'check to see if its a source connected to a switchboard
                 If TypeOf Me_I.Supplies.Item(Me_I.Switchboards.IndexOf(switchboard)).TreeNode Is supply Then
                     If parallelsources.Contains(Me_I.Supplies.Item(Me_I.Switchboards.IndexOf(switchboard)).TreeNode) Then
-                        parallelsfed.Add(switchboard.TreeNode, switchboard.Supplies.Item(Me_I.Switchboards.IndexOf(switchboard)).TreeNode)
+                        parallelsfed.Add(switchboard.TreeNode, Me_I.Supplies.Item(Me_I.Switchboards.IndexOf(switchboard)).TreeNode)
                     End If
                 End If
             Next
