@@ -100,6 +100,8 @@ Namespace Layouts
                                     ActiveSwitchboard.TreeNode.RemoveWithCircuit()
                                     CType(switchboard_node.Tag, Object)._disable_circuit_add_remove_handler = False
                                     switchboard_node.Nodes.Insert(_fallback_node_index, _fallback_spare_node)
+                                Else
+                                    _fallback_spare_node = Nothing
                                 End If
 
                             End If
@@ -194,7 +196,7 @@ Namespace Layouts
                     ElectricalOMCommon.Functions.SkipRaiseDrawConductor = old_skip_raise_draw_conductor
                     ' The suppression flag has been restored, so compacted layouts redraw every
                     ' circuit's conductor here.
-                    If _previous_layout_manager.CompactedMode Then
+                    If _previous_layout_manager IsNot Nothing AndAlso _previous_layout_manager.CompactedMode Then
 
                         For Each cm As CircuitOM In _previous_layout_manager.Circuits
                             cm.RaiseDrawConductor()
