@@ -230,7 +230,7 @@ Namespace Layouts
                 End If
             End Get
             Set(ByVal value As MiviTro.Geometry.Box)
-                MyBase.BoundingBox = value
+                MyBase.BoundingBoxForConductors = value
             End Set
         End Property
 #End Region
