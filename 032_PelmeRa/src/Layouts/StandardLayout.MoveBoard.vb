@@ -166,6 +166,9 @@ Namespace Layouts
                             _info._circuit.IsManualMode = False
                             If Not _player Is Nothing Then _player._remove_conductor_padding(Me, _info._index)
                         End If
+                    Else
+                        _info._circuit.IsManualMode = False
+                        If Not _player Is Nothing Then _player._remove_conductor_padding(Me, _info._index)
                     End If
                 End If
             Next
