@@ -94,6 +94,10 @@ Namespace Layouts
                             _offset = 1
                         Case ElectricalOMCommon.Elements.Phase.ST
                             _offset = 0
+                        Case ElectricalOMCommon.Elements.Phase.R, ElectricalOMCommon.Elements.Phase.S, ElectricalOMCommon.Elements.Phase.T
+                            ' A single phase keeps slot 0, so slots 1 and 2 are both cleared.
+                            Me.Internal._remove_all_devices_keep_collapsed(_index + 1, side)
+                            _offset = 2
                     End Select
                     Me.Internal._remove_all_devices_keep_collapsed(_index + _offset, side)
                 ElseIf _new_phase <> ElectricalOMCommon.Elements.Phase.RST Then
