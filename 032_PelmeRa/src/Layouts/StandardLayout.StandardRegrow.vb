@@ -46,6 +46,12 @@ Namespace Layouts
       If _way Is Nothing Then Return
 
       way_ndeces = _phase_indexes(_way.Phase)
+
+      If Me.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.ConnectionPoint Then
+        If CType(Me.TreeNode, ElectricalOMCommon.db)._TransformerInverter Then
+          way_ndeces = {0}
+        End If
+      End If
       ' This is the last phase index plus one. For example, indexes {0, 2} give size 3.
       siz = way_ndeces((way_ndeces.Length - 1)) + 1
 
