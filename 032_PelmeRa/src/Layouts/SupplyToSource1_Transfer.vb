@@ -36,8 +36,8 @@ Namespace Layouts
         End Function
     End Class
     ''' <summary>
-    ''' Single-phase form over ContainerST1. It only forwards constructors and inherits
-    ''' serialization and cloning.
+    ''' Single-phase form over ContainerST1. It forwards constructors, inherits serialization
+    ''' and clones as its own type.
     ''' </summary>
     Partial Public Class _1PhTransferSwitch
         Inherits TransferSwitch(Of Groups.ContainerST1(Of CircuitOM))
@@ -50,10 +50,22 @@ Namespace Layouts
         Public Sub New(ByVal cp As _1PhTransferSwitch, ByVal _initialization_method As Elements.InitializationMethod)
             MyBase.New(cp, _initialization_method)
         End Sub
+        Private Sub New(ByVal cp As _1PhTransferSwitch)
+            MyBase.New(cp)
+        End Sub
+        Public Overrides Function clone() As Primitives.ExposedOM
+            Return New _1PhTransferSwitch(Me)
+        End Function
+        Public Overrides Function clone_no_children() As Primitives.ExposedLayoutOM
+            Return New _1PhTransferSwitch(Me, Elements.InitializationMethod.Normal)
+        End Function
+        Public Overrides Function clone_for_new_supply() As Primitives.ExposedLayoutOM
+            Return New _1PhTransferSwitch(Me, Elements.InitializationMethod.FromCloning)
+        End Function
     End Class
     ''' <summary>
-    ''' Three-phase form over WaysContainerST3. It only forwards constructors and inherits
-    ''' serialization and cloning.
+    ''' Three-phase form over WaysContainerST3. It forwards constructors, inherits serialization
+    ''' and clones as its own type.
     ''' </summary>
     Partial Public Class _3PhTransferSwitch
         Inherits TransferSwitch(Of Groups.WaysContainerST3(Of CircuitOM))
@@ -66,5 +78,17 @@ Namespace Layouts
         Public Sub New(ByVal cp As _3PhTransferSwitch, ByVal _initialization_method As Elements.InitializationMethod)
             MyBase.New(cp, _initialization_method)
         End Sub
+        Private Sub New(ByVal cp As _3PhTransferSwitch)
+            MyBase.New(cp)
+        End Sub
+        Public Overrides Function clone() As Primitives.ExposedOM
+            Return New _3PhTransferSwitch(Me)
+        End Function
+        Public Overrides Function clone_no_children() As Primitives.ExposedLayoutOM
+            Return New _3PhTransferSwitch(Me, Elements.InitializationMethod.Normal)
+        End Function
+        Public Overrides Function clone_for_new_supply() As Primitives.ExposedLayoutOM
+            Return New _3PhTransferSwitch(Me, Elements.InitializationMethod.FromCloning)
+        End Function
     End Class
 End Namespace
