@@ -41,7 +41,7 @@ Public Class Boundary
             End If
 
             Return (upper_index)
-        ElseIf (c_up > 0) Then
+        ElseIf (c_up >= 0) Then
 
             Dim _d = (upper_index - lower_index)
 
@@ -97,7 +97,7 @@ Public Class Boundary
             End If
 
             Return (lower_index)
-        ElseIf (c_up < 0) Then
+        ElseIf (c_up <= 0) Then
 
             Dim _d = upper_index - lower_index
 
@@ -151,7 +151,7 @@ Public Class Boundary
             End If
 
             Return (upper_index)
-        ElseIf (c_up > 0) Then
+        ElseIf (c_up >= 0) Then
 
             Dim _d = (upper_index - lower_index)
 
@@ -200,7 +200,7 @@ Public Class Boundary
             End If
 
             Return (lower_index)
-        ElseIf (c_up < 0) Then
+        ElseIf (c_up <= 0) Then
 
             Dim _d = upper_index - lower_index
 
