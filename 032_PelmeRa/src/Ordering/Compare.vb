@@ -419,8 +419,8 @@ Namespace Ordering
 
         ''' <summary>
         ''' Puts x first only when x's bottom edge, lowered by padding, is still above y's top edge.
-        ''' Every other case returns 1, including equal boxes. Example: x.Min.y 10, padding 0.5,
-        ''' y.Max.y 9 gives 9.5 &gt; 9, so -1.
+        ''' It returns 1 in the mirror case, and every other case, including equal boxes, goes to
+        ''' the tie-break. Example: x.Min.y 10, padding 0.5, y.Max.y 9 gives 9.5 &gt; 9, so -1.
         ''' </summary>
         <Serializable()> _
         Public Class DUAutoCompare
@@ -433,19 +433,21 @@ Namespace Ordering
             Public Function Compare(ByVal x As ComparableBaseOM, ByVal y As ComparableBaseOM) As Integer Implements System.Collections.Generic.IComparer(Of ComparableBaseOM).Compare
                 Dim x_box As Box = x.BoundingBox
                 Dim y_box As Box = y.BoundingBox
+                If CBool(_same_object(x, y)) Then Return 0
                 If x_box.Min.y - padding > y_box.Max.y Then
                     Return -1
-                Else
+                ElseIf y_box.Min.y - padding > x_box.Max.y Then
                     Return 1
+                Else
+                    Return CType(x, IComparable(Of BaseOM)).CompareTo(CType(y, BaseOM))
                 End If
 
             End Function
         End Class
 
         ''' <summary>
-        ''' y's right edge is shifted by PaddingX before comparing. Example: x.Max.x 5.05 and
-        ''' y.Max.x 5.0 give 5.05 &lt; 5.1, so -1. The tie-break runs only when x.Max.x equals
-        ''' y.Max.x + PaddingX exactly.
+        ''' Right edges that differ by PaddingX or less go to the tie-break. Example: x.Max.x 4.8
+        ''' and y.Max.x 5.0 give 4.9 &lt; 5.0, so -1, while 5.05 against 5.0 goes to the tie-break.
         ''' </summary>
         <Serializable()> _
         Public Class RRCompare
@@ -453,7 +455,8 @@ Namespace Ordering
             Public Function Compare(ByVal x As ComparableBaseOM, ByVal y As ComparableBaseOM) As Integer Implements System.Collections.Generic.IComparer(Of ComparableBaseOM).Compare
                 Dim x_box As Box = x.BoundingBox
                 Dim y_box As Box = y.BoundingBox
-                If x_box.Max.x < y_box.Max.x + PaddingX Then
+                If CBool(_same_object(x, y)) Then Return 0
+                If x_box.Max.x + PaddingX < y_box.Max.x Then
                     Return -1
                 ElseIf x_box.Max.x > y_box.Max.x + PaddingX Then
                     Return 1
@@ -485,7 +488,7 @@ Namespace Ordering
         End Class
 
         ''' <summary>
-        ''' y's top edge is raised by PaddingY before comparing x's top edge against it.
+        ''' Top edges that differ by PaddingY or less go to the tie-break.
         ''' </summary>
         <Serializable()> _
         Public Class UUCompare
@@ -493,7 +496,8 @@ Namespace Ordering
             Public Function Compare(ByVal x As ComparableBaseOM, ByVal y As ComparableBaseOM) As Integer Implements System.Collections.Generic.IComparer(Of ComparableBaseOM).Compare
                 Dim x_box As Box = x.BoundingBox
                 Dim y_box As Box = y.BoundingBox
-                If x_box.Max.y < y_box.Max.y + PaddingY Then
+                If CBool(_same_object(x, y)) Then Return 0
+                If x_box.Max.y + PaddingY < y_box.Max.y Then
                     Return -1
                 ElseIf x_box.Max.y > y_box.Max.y + PaddingY Then
                     Return 1
