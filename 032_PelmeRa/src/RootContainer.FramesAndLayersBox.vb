@@ -400,6 +400,9 @@ Partial Public Class RootContainer
                                 _schematics_control._main.Cursor = Cursors.Default
                             End If
                         End If
+                    ElseIf _redraw_id IsNot Nothing Then
+                        EnableRedraw(_redraw_id, True)
+                        _schematics_control._main.Cursor = Cursors.Default
                     End If
                 End If
             Catch ex As Exception
