@@ -168,7 +168,7 @@ Partial Public Class RootContainer
         _layers.AddItem(zero_layer)
         _doc.ActiveLayer = zero_layer
         ' With no saved circuit map, the supply circuit gets a freshly created layer.
-        If _active_supply IsNot Nothing AndAlso _layers_circuits_dictionary.Count = 0 AndAlso DirectCast(_active_supply, ElectricalOMCommon.Tree.TreeNode).ExtendedTag IsNot Nothing Then _create_layer(DirectCast(_active_supply, ElectricalOMCommon.Tree.TreeNode).ExtendedTag)
+        If _active_supply IsNot Nothing AndAlso (_layers_circuits_dictionary Is Nothing OrElse _layers_circuits_dictionary.Count = 0) AndAlso DirectCast(_active_supply, ElectricalOMCommon.Tree.TreeNode).ExtendedTag IsNot Nothing Then _create_layer(DirectCast(_active_supply, ElectricalOMCommon.Tree.TreeNode).ExtendedTag)
         Dim action_are_main As Boolean
         'Create all the layers from the dictionary.
         If _layers_circuits_dictionary IsNot Nothing Then
@@ -182,7 +182,7 @@ Partial Public Class RootContainer
                     _layers_dictionary(circuit) = obj_layer
                     ' Records whether the supply circuit already received a saved layer. If not,
                     ' one is created after both loops.
-                    If circuit Is DirectCast(_active_supply, ElectricalOMCommon.Tree.TreeNode).ExtendedTag Then action_are_main = True
+                    If _active_supply IsNot Nothing AndAlso circuit Is DirectCast(_active_supply, ElectricalOMCommon.Tree.TreeNode).ExtendedTag Then action_are_main = True
                 Next
                 'Once we have added the layer, because we reached here and called _create_background_for_layer, the state is the layer is defrozen.
                 'Lets put it to frozen state, because this state also checks the layer is not for drafting.
