@@ -101,6 +101,7 @@ Partial Public Class RootContainer
             ' only when it was already hidden before this call.
             _frame._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
             Dim page_box_frame As Box = _active_layer.GetReferenceObjects.GetBoundingBox(True, False)
+            _frame._frame_figure.visibility = old_visibility
             If page_box IsNot Nothing AndAlso old_visibility = vdFigure.VisibilityEnum.Invisible Then
                 ' The frame is centred horizontally on the page objects and aligned to their
                 ' top edge. With a page 400 wide and 300 high, and objects with LowerRight.x
