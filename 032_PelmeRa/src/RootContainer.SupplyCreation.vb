@@ -298,8 +298,11 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
                 ' Turn undo off during Reorientate so the orientation does not become an undo step
                 ' of its own, then turn it back on.
                 _new_supply.ExtendedTag._undo_active = False
-                _new_supply.ExtendedTag.Reorientate(_orientation)
-                _new_supply.ExtendedTag._undo_active = True
+                Try
+                    _new_supply.ExtendedTag.Reorientate(_orientation)
+                Finally
+                    _new_supply.ExtendedTag._undo_active = True
+                End Try
                 Dim ly As LayoutOM = _new_supply.ExtendedTag
                 _doc.ZoomWindow(ly.BoundingBox.min, ly.BoundingBox.max)
                 With _doc
