@@ -65,16 +65,20 @@ Partial Public Class RootContainer
                 _originating_circuit = Nothing
             End Try
 
+            Dim _frozen As Boolean = False
             Try
                 ' The entity list is cached across clicks. It is cleared on failure so that
                 ' the next click fetches it again.
                 If _ActiveLayersEntities Is Nothing Then _ActiveLayersEntities = _doc.ActiveLayer.GetReferenceObjects
                 _doc.FreezeEntityDrawEvents.Push(True)
+                _frozen = True
                 ' Draw events stay frozen only for the hit test. Each matched figure lands in
                 ' figs.
                 _doc.ActiveLayOut.GetInnerEntitiesListFromPoint(_ActiveLayersEntities, p, 5, figs, ents, True)
+                _frozen = False
                 _doc.FreezeEntityDrawEvents.Pop()
             Catch ex As Exception
+                If _frozen Then _doc.FreezeEntityDrawEvents.Pop()
                 _ActiveLayersEntities = Nothing
                 Return
             End Try
