@@ -63,7 +63,7 @@ Partial Public Class RootContainer
                     If x < 0 OrElse CType(item, SwitchBoardOM).Supplies(x) Is Nothing Then 'If a supply is hidden !
                         ok = False
                     Else
-                        e._ParentForSchedules = CType(item, SwitchBoardOM).Supplies(x).TreeNode
+                        If Not e Is Nothing Then e._ParentForSchedules = CType(item, SwitchBoardOM).Supplies(x).TreeNode
                         ' A sibling whose side B is invisible is not counted as an incomer,
                         ' but its schedule parent set above is kept.
                         If CType(item, SwitchBoardOM).Internal._side_b_visible = vdFigure.VisibilityEnum.Invisible Then
@@ -266,6 +266,7 @@ Partial Public Class RootContainer
             If _switches_applied(_index1) = True Then
                 Dim _swc As SwitchesConfigurationItem = _switches_configuration_items.Item(_index1)
                 Dim _switch_board = _swc._switchboard.ActiveSwitchboard
+                If _switch_board Is Nothing Then Continue For
                 If _swc._has_previous_coupler Then
                     If _swc._previous_coupler_open Then
                         Dim _previous_switchboard As SwitchBoardOM = _switch_board._get_previous_switchboard()
