@@ -671,7 +671,7 @@ Partial Public Class RootContainer
                                 If _sw_board Is Nothing OrElse
                                     Not _sw_board._has_leveled_supply OrElse
                                     (_leveled_group IsNot Nothing AndAlso
-                                        Not _leveled_group._tethering_acceptable) Then
+                                        _leveled_group._tethering_acceptable) Then
                                     _fun.Add(New Object() {"Tether", True})
                                 End If
                             End If
