@@ -292,7 +292,7 @@ Partial Public Class RootContainer
                                         If grip_selection.HasFlag(GripSelection.Placeholder) Then
 
                                             Me.TreeView.SelectedNode = ndd
-                                            If Not cir.Layer Is _active_layer Then
+                                            If If(cir Is Nothing, Not ndd.ExtendedTag.Layer Is _active_layer, Not cir.Layer Is _active_layer) Then
                                                 ' There is no ContainsKey guard here, so the node's
                                                 ' layer must already be in _layers_items_dictionary,
                                                 ' or Item throws KeyNotFoundException.
@@ -307,7 +307,7 @@ Partial Public Class RootContainer
                                                Or grip_selection.HasFlag(GripSelection.CPD) _
                                                Or grip_selection.HasFlag(GripSelection.RCD) Then
 
-                                            If cir.Layer Is _active_layer Then
+                                            If If(cir Is Nothing, ndd.ExtendedTag.Layer Is _active_layer, cir.Layer Is _active_layer) Then
                                                 Me.TreeView.SelectedNode = ndd
                                             Else
                                                 Me._flag_dont_select_page_from_symbol_click = True
