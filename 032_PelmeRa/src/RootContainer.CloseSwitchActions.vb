@@ -239,7 +239,7 @@ Partial Public Class RootContainer
 
         EnableLayout(_guid)
 
-        Functions.SkipRaiseDrawConductor = False
+        Functions.SkipRaiseDrawConductor = _skip_raise_drawconductor
 
         ' Changed boards are redrawn only after EnableLayout, so they are drawn against the
         ' final layout.
@@ -298,17 +298,24 @@ Partial Public Class RootContainer
         ' block guarantees _end_switching runs even if the close throws.
         Dim own_tie_substep = withUndo AndAlso Not auto_close_all AndAlso Not for_source_supply_deletion AndAlso _has_ties(TryCast(g, SwitchBoardOM))
         If own_tie_substep Then _begin_switching()
+        Dim _guid As Guid
+        Dim _layout_disabled As Boolean = False
+        Dim _update_open As Boolean = False
+        Dim _autozoom As Boolean = TreeView.ZoomToNodeAllow
+        Dim _skip_raise_drawconductor As Boolean = Functions.SkipRaiseDrawConductor
         Try
             UnderOpenCloseSwitchFunctionality = True
-            Dim _guid As Guid = DisableLayout()
-            Dim _autozoom As Boolean = TreeView.ZoomToNodeAllow
+            _guid = DisableLayout()
+            _layout_disabled = True
             TreeView.ZoomToNodeAllow = False
-            Dim _skip_raise_drawconductor As Boolean = Functions.SkipRaiseDrawConductor
             Functions.SkipRaiseDrawConductor = True
 
             ' In auto-close-all mode the caller owns BeginUpdate, EndUpdate and the undo step.
             ' That lets many closes share one tree update and one undo entry.
-            If auto_close_all = False Then TreeView.BeginUpdate()
+            If auto_close_all = False Then
+                TreeView.BeginUpdate()
+                _update_open = True
+            End If
             If withUndo AndAlso auto_close_all = False Then TreeView._RaiseNeedsBeginUndo("Make closed Change supply " & g.TreeNode.Text, 1, _undo)
             TreeView.SkipTreeSelectEvent = True
 
@@ -387,6 +394,7 @@ Partial Public Class RootContainer
                     End If
                 End If
                 TreeView.EndUpdate()
+                _update_open = False
             End If
 
             ' Recalculation and the save mark are skipped in batch mode; the batch caller does
@@ -398,6 +406,7 @@ Partial Public Class RootContainer
                 _schematics_control._main.isSave = "*"
             End If
             EnableLayout(_guid)
+            _layout_disabled = False
             ' Layout is requested only after EnableLayout, so the request is not made while
             ' layout is disabled.
             If lay_central Then
@@ -410,6 +419,14 @@ Partial Public Class RootContainer
 
             TreeView.ZoomToNodeAllow = _autozoom
             UnderOpenCloseSwitchFunctionality = False
+        Catch
+            TreeView.SkipTreeSelectEvent = False
+            Functions.SkipRaiseDrawConductor = _skip_raise_drawconductor
+            If _update_open Then TreeView.EndUpdate()
+            If _layout_disabled Then EnableLayout(_guid)
+            TreeView.ZoomToNodeAllow = _autozoom
+            UnderOpenCloseSwitchFunctionality = False
+            Throw
         Finally
             If own_tie_substep Then _end_switching()
         End Try
