@@ -173,7 +173,8 @@ Partial Public Class RootContainer
                 TreeView.ZoomToNode(_event_args.Node, False)
             End If
         Catch ex As Exception
-
+            SkipRedrawAfterLayerSelected = False
+            _schematics_control._main.cursor = Cursors.Default
         End Try
         ' This runs after the Try, so redraw is re-enabled with the same guid even when the
         ' selection code throws.
