@@ -51,12 +51,12 @@ Partial Public Class RootContainer
         Dim _removal1 As New List(Of CircuitOM)
         ' Groups downstream of this board could form a loop if they fed it.
         _list.RemoveMany(_distribution_board._downstream_groups_not_eligible_for_supply(_removal1)) 'craziness removal to avoid circle dependence
-        _list.RemoveMany(_for_removal)
         ' The filter runs on a clone because _list is modified by the removal.
         _list.RemoveMany(_list.Clone.where(Function(_group) _group._contained_within(_distribution_board)))
 
         'here we deal with all those complicated rules for switchboards only
         _available_supplies_treatment_for_switchboard(_distribution_board, _list, _for_removal)
+        _list.RemoveMany(_for_removal)
 
         'the idea here is that we should remove from the list any switchboard that use as a supply a circuit that is a prolongation of the switchboard that we try
         'to add supply for
