@@ -148,7 +148,7 @@ Partial Public Class RootContainer
         If TypeOf _supply Is CircuitOM Then
             Dim _source As CircuitOM = _supply
             _source.IsManualMode = True
-            _make_conductors_non_manualmode(supply)
+            _make_conductors_non_manualmode(_source)
         End If
 
         Dim extension = TryCast(_switchboard, ExtensionBoardOM)
