@@ -67,7 +67,7 @@ Partial Public Class RootContainer
         Try
             Atoms = CType(info.GetValue("Atoms", GetType(Groups.Container(Of CircuitOM))), Groups.Container(Of CircuitOM))
         Catch ex As Exception
-            Return
+            Throw
         End Try
         If version = "b1" AndAlso Atoms.Count > 0 Then
             ElectricalOMCommon.Functions.BetaRecreateSupply = CType(Atoms.Item(0).TreeNode, ElectricalOMCommon.supply)
