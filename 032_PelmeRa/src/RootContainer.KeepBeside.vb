@@ -380,7 +380,7 @@ SKIP_TIE:
                        'Add info to the outline'
                        _result.Add(_section)
                        'Add parts to top section'
-                       If _node IsNot _board_node AndAlso _tied_sections.ContainsKey(_section) Then Exit Sub
+                       If _node IsNot _board_node AndAlso TypeOf _section Is SwitchBoardOM AndAlso _tied_sections.ContainsKey(DirectCast(_section, SwitchBoardOM)) Then Exit Sub
                        'Iterate its children'
                        For Each _child As TreeNode In _node.Nodes
                            _iterate(_child)
