@@ -259,7 +259,7 @@ Partial Public Class RootContainer
     Public Function _bring_up_din_rail_levels(ByVal g As Object,
                                        ByRef _level As UInteger,
                                        Optional _check_that_only_one_option_exists As Boolean = False) As Boolean
-        Dim _levels = New DinRailLevels(g)
+        Using _levels = New DinRailLevels(g)
         _levels.ComboBox1.SelectedIndex = 0
         If _check_that_only_one_option_exists Then
             If _levels.ComboBox1.Items.Count > 1 Then
@@ -275,6 +275,7 @@ Partial Public Class RootContainer
         Else
             Return False
         End If
+        End Using
     End Function
 #End Region
 
@@ -641,10 +642,10 @@ Partial Public Class RootContainer
 #Region "Undo/Redo"
 
     Public Function Undo() As Boolean Implements IUndoRedo.Undo
-        Me._undo_history.Undo()
+        Return Me._undo_history.Undo()
     End Function
     Public Function Redo() As Boolean Implements IUndoRedo.Redo
-        Me._undo_history.Redo()
+        Return Me._undo_history.Redo()
     End Function
 #End Region
     Public Sub _update_actions_id_for_redo(ByVal actions_id As UInt64) _
@@ -752,7 +753,7 @@ Partial Public Class RootContainer
             Dim _neutral As Boolean
             _group._number_and_phase(_phases_number, _neutral)
             For _j As Integer = 0 To _phases_number - 1
-                If _children.Nodes.Count > _j Then
+                If _children.Nodes.Count > _node_index Then
                     _children.RemoveAt(_node_index)
                 End If
             Next
