@@ -206,7 +206,7 @@ Partial Public Class RootContainer
         Dim _owner = If(_tie.IsEnd(_tie.CableHolder), _tie.CableHolder, _tie.EndB)
         ' A slot whose board holds the cable itself has no other owner to point to.
         If _owner Is _gp Then Return Nothing 'The cable-owner is _gp itself
-        If _owner.ActiveSwitchboard Is _owner Then Return _owner.ActiveSwitchboard.TreeNode
+        If _owner.ActiveSwitchboard IsNot _owner Then Return _owner.ActiveSwitchboard.TreeNode
         Return _owner.TreeNode
     End Function
 
