@@ -114,11 +114,11 @@ Partial Public Class RootContainer
             MyBase.New(_ienumerable, _icomparer)
         End Sub
         ''' <summary>
-        ''' MemberwiseClone is shallow, so the clone's fields refer to the same internal objects as
+        ''' The clone holds its own copy of the elements and uses the same comparer as
         ''' this set.
         ''' </summary>
         Public Function _clone() As ExtendedSortedSet(Of T)
-            Return CType(MemberwiseClone(), ExtendedSortedSet(Of T))
+            Return New ExtendedSortedSet(Of T)(Me, Comparer)
         End Function
     End Class
 
@@ -154,7 +154,9 @@ Partial Public Class RootContainer
             MyBase.New(_ienumerable)
         End Sub
         Public Function _clone() As ExtendedDictionary(Of K, V)
-            Return CType(MemberwiseClone(), ExtendedDictionary(Of K, V))
+            Dim _copy As New ExtendedDictionary(Of K, V)(Me)
+            _copy._deserialized = _deserialized
+            Return _copy
         End Function
     End Class
 #End Region
@@ -248,7 +250,7 @@ Partial Public Class RootContainer
             Return ret
         End Function
         Public Overrides Function ToString() As String
-            Return DB.Description
+            Return If(DB?.Description, MyBase.ToString())
         End Function
     End Class
     Private Sub _remove_own_supplies(_board As SwitchBoardOM)
@@ -358,6 +360,7 @@ Partial Public Class RootContainer
         Dim _new_board As SwitchBoardOM = Nothing
         Dim _new_ties As New List(Of TieConnection)
         Dim _ignores As New List(Of String)
+        Dim _failed As Boolean
         _begin_chain_edit()
         ' The chain edit is closed even when the paste throws or gives no board.
         Try
@@ -458,8 +461,16 @@ Partial Public Class RootContainer
             Next
             _settle_new_ties(_new_ties, False)
             _clear_rows_under(_new_board.ActiveSwitchboard)
+        Catch
+            _failed = True
+            Throw
         Finally
             _end_chain_edit()
+            If _failed Then
+                TreeView._RaiseNeedsEndUndo(_event_index)
+                EnableRedraw(_last_redraw, True)
+                _schematics_control._main.Cursor = Cursors.Default
+            End If
         End Try
         Dim _new_node = _new_board?.ActiveSwitchboard.TreeNode
         ' The new board is selected only when its node is in a tree view.
