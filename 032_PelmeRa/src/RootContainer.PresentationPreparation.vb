@@ -35,6 +35,7 @@ Partial Public Class RootContainer
 
         Dim _effective_layers As New List(Of vdLayer)
 
+        _layers_circuits_dictionary.Clear()
         For Each _k In _layers_dictionary.Keys
             ' Circuits that are null, deleted or disposed do not make their page effective.
             If Not _k Is Nothing AndAlso Not _k.Internal.Deleted AndAlso Not _k.Disposed Then
