@@ -115,8 +115,10 @@ Partial Public Class RootContainer
                                         End If
                                     End If
 
-                                    State.Container._add_to_layer(lm, CType(item.Tag, vdLayer))
-                                    lm._page_post_op()
+                                    If Not lm Is Nothing Then
+                                        State.Container._add_to_layer(lm, CType(item.Tag, vdLayer))
+                                        lm._page_post_op()
+                                    End If
 
                                 End If
 
@@ -536,7 +538,10 @@ Partial Public Class RootContainer
                         ' ends the command.
                         Dim pl As Placeholder = TryCast(State.Arguments(State.Arguments.Length - 1), Placeholder)
 
-                        If pl Is Nothing Then Exit Select
+                        If pl Is Nothing Then
+                            State.Container.under_action_skip_multiselection = False
+                            Exit Select
+                        End If
 
                         State.Container.MovePlaceholder_CalcLabel(pl)
 
@@ -974,6 +979,8 @@ Partial Public Class RootContainer
                         ' When CanRemoveSupply reports False, the command ends without a message.
                         If Not CBool(State.Extra.CanRemoveSupply(State.Arguments(1))) Then Exit Select
 
+                        Dim _supply_undo_ended As Boolean = False
+
                         Try
 
                             State.Container.TreeView._RaiseNeedsBeginUndo("Remove and Replace supply", True, undoKey)
@@ -986,6 +993,7 @@ Partial Public Class RootContainer
                             State.Extra.RemoveSupplyAdjusted(State.Arguments(1))
 
                             State.Container.TreeView._RaiseNeedsEndUndo(undoKey)
+                            _supply_undo_ended = True
                             Algo._possition_locked = True
 
                             State.Extra.RaiseDrawConductor()
@@ -1000,6 +1008,14 @@ Partial Public Class RootContainer
                             State.Container._schematics_control._main.is_save()
 
                         Catch ex As Exception
+
+                            If Not _supply_undo_ended Then
+                                State.Container.TreeView._RaiseNeedsEndUndo(undoKey)
+                                Algo._possition_locked = True
+                            End If
+                            Algo._removing_circuits = Nothing
+
+                            System.Windows.Forms.MessageBox.Show(ex.Message, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
 
                         End Try
 
@@ -1169,6 +1185,7 @@ Partial Public Class RootContainer
                             State.Container._dont_allow_push_To_Stack_for_gage_history = Nothing
 
                         Catch ex As Exception
+                            State.Container._dont_allow_push_To_Stack_for_gage_history = Nothing
                             ' The error is shown, but the undo step below is still ended, the wait
                             ' form is closed, and the document is marked as changed.
                             System.Windows.Forms.MessageBox.Show(ex.Message, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
@@ -1892,6 +1909,8 @@ Partial Public Class RootContainer
                                 State.Container.TreeView._RaiseNeedsEndUndo(undoKey)
 
                             End If
+
+                            scmd.Dispose()
 
                             ' The flag is cleared whether the dialog was confirmed or cancelled.
                             SkipRaiseDrawConductor = Nothing
