@@ -122,11 +122,18 @@ Partial Public Class RootContainer
     ''' </summary>
     Sub _presentation()
         ElectricalOMCommon.Functions.Presentation_mode_GLOBAL = True
-        Dim p As New PrintPreview()
-        p.root = Me
-        p.ShowDialog()
-        _finish_presentation()
-        ElectricalOMCommon.Functions.Presentation_mode_GLOBAL = False
+        Dim p As PrintPreview = Nothing
+        Try
+            p = New PrintPreview()
+            p.root = Me
+            p.ShowDialog()
+            _finish_presentation()
+        Finally
+            If p IsNot Nothing Then
+                p.Dispose()
+            End If
+            ElectricalOMCommon.Functions.Presentation_mode_GLOBAL = False
+        End Try
     End Sub
 
     ''' <summary>
