@@ -280,6 +280,9 @@ Partial Public Class RootContainer
     End Sub
 
     Protected Sub _ResetControlInternal(schematics_control As SchematicsControl, Optional layers_box As ToolStripComboBox = Nothing)
+        If _doc IsNot Nothing Then
+            RemoveHandler _doc.OnAfterModifyObject, AddressOf _before_modify
+        End If
         ' Without a control (the repair helper) the document set beforehand is kept.
         If schematics_control IsNot Nothing Then
         Dim _base_control As MiviTro.Professional.Control.MiviTroBaseControl = schematics_control.vdfBaseControl
@@ -497,7 +500,7 @@ Partial Public Class RootContainer
             _groups_coord(group.Layer) = New Wintellect.PowerCollections.OrderedSet(Of ComparableBaseOM)
         End If
         ' When the group is already present nothing changes. Otherwise the orderings are
-        ' copied for undo before a set is created for the layer.
+        ' copied for undo, a set is created for the layer if needed, and the group is added.
         If _groups_coord.ContainsKey(group.Layer) AndAlso _groups_coord(group.Layer).Contains(group) Then
         Else
             'copy orderings for undo
@@ -505,6 +508,7 @@ Partial Public Class RootContainer
             If Not _groups_coord.ContainsKey(_layer) Then
                 _groups_coord(_layer) = New Wintellect.PowerCollections.OrderedSet(Of ComparableBaseOM)
             End If
+            _add_to_set(_groups_coord(_layer), group)
         End If
     End Sub
     Public Sub _add_group(group As Primitives.LayoutOM)
