@@ -186,18 +186,21 @@ Partial Public Class RootContainer
         'do a breadth search for  switchboards
         If TypeOf cir Is Primitives.SwitchBoardOM Then
             Dim dscirc As Primitives.SwitchBoardOM = CType(cir, Primitives.SwitchBoardOM)
-            ' Linked switchboards are added without the layer, deleted or document checks
-            ' applied to circuits. A link that shares this switchboard's Internal is skipped.
+            ' Deleted linked switchboards are skipped, and linked switchboards are added only
+            ' when on the requested layer, though the search still descends through them.
+            ' A link that shares this switchboard's Internal is skipped.
             If dscirc.SwitchboardNext IsNot Nothing AndAlso
                     (dscirc.SwitchboardNext.Internal IsNot cir.Internal) AndAlso
+                    Not CBool(dscirc.SwitchboardNext.Deleted) AndAlso
                     Not _set.Contains(dscirc.SwitchboardNext) Then
-                _set.Add(dscirc.SwitchboardNext)
+                If layer Is Nothing OrElse dscirc.SwitchboardNext.Layer Is layer Then _set.Add(dscirc.SwitchboardNext)
                 _set_groups_below(dscirc.SwitchboardNext, _set, layer, visited_g)
             End If
             If dscirc.SwitchboardPrevious IsNot Nothing AndAlso
                     dscirc.SwitchboardPrevious.Internal IsNot cir.Internal AndAlso
+                    Not CBool(dscirc.SwitchboardPrevious.Deleted) AndAlso
                     Not _set.Contains(dscirc.SwitchboardPrevious) Then
-                _set.Add(dscirc.SwitchboardPrevious)
+                If layer Is Nothing OrElse dscirc.SwitchboardPrevious.Layer Is layer Then _set.Add(dscirc.SwitchboardPrevious)
                 _set_groups_below(dscirc.SwitchboardPrevious, _set, layer, visited_g)
             End If
         End If
