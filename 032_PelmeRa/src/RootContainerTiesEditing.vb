@@ -52,7 +52,10 @@ Partial Public Class RootContainer
             Dim _t1 = _install_tie(_tp.ActiveSwitchboard, _b.ActiveSwitchboard)
             Dim _t2 = If(_t1 Is Nothing, Nothing, _install_tie(_b.ActiveSwitchboard, _tq.ActiveSwitchboard))
             ' If either new tie can't be installed, the split is skipped and the old tie stays.
-            If _t1 Is Nothing OrElse _t2 Is Nothing Then Exit Try
+            If _t1 Is Nothing OrElse _t2 Is Nothing Then
+                If Not _t1 Is Nothing Then _drop_tie(_t1)
+                Exit Try
+            End If
             _feed_on(_t1, _t1.EndB)
             _remove_disconnected_supply(_t1.EndB.ActiveSwitchboard, _sup_circ, _dummy_node)
             'carry the old tie's cable over to the two new ties
