@@ -257,7 +257,7 @@ Partial Public Class SchematicsControl
     ''' outcome is reported in a message box.
     ''' </summary>
     Public Sub Export(Optional DBLayout As Boolean = False, Optional from_seleced As Boolean = False, Optional from_selected_num As Integer = 0, Optional path As String = "", Optional filename As String = "", Optional scale_factor As Double = 1.0)
-        Dim docComponent As vdDocumentComponent
+        Dim docComponent As vdDocumentComponent = Nothing
         Dim lastLayer As vdLayer = Nothing
         ' The export runs when there is no layer box or when it has items. A layer box with no
         ' items makes this a no-op.
@@ -378,7 +378,7 @@ Partial Public Class SchematicsControl
                             Dim logoDef As New vdImageDef(docComponent.Document, "Logo")
                             logoDef.FileName = CStr(_main.ProjectData.ProjectInfo.LogoDir)
                             Dim logoImage As New vdImage(docComponent.Document, logoDef, New gPoint(), 1.0, 0.0)
-                            docComponent.Document.Images.AddItem(logoImage)
+                            docComponent.Document.Images.AddItem(logoDef)
                             ' The frame block and the block of its first nested insert get
                             ' fresh GUID names, so they don't collide with blocks of the same
                             ' name already in the export document. Only the first nested
@@ -505,6 +505,9 @@ Partial Public Class SchematicsControl
                 ' The cursor reset and redraw below run whether or not the export failed.
                 MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(262144, MessageBoxOptions))
             End Try
+            If docComponent IsNot Nothing Then
+                docComponent.Dispose()
+            End If
             If _main IsNot Nothing Then
                 _main.Cursor = Cursors.Default
             End If
