@@ -159,8 +159,9 @@ Partial Public Class SchematicsControl
 
 
         ' Sorting happens only when the selection was replaced rather than toggled with shift.
-        ' Pairs of elements sort by ascending Index (Index 2 before 5); other allowed pairs
-        ' return 1, and pairs failing AllowInSelection compare as equal.
+        ' Pairs of elements sort by ascending Index (Index 2 before 5); an element sorts before
+        ' a non-element, other allowed pairs compare as equal, and pairs failing
+        ' AllowInSelection compare as equal.
         If b_reset AndAlso _multi_selections_for_copy_paste IsNot Nothing AndAlso _multi_selections_for_copy_paste.Count > 1 Then
             _multi_selections_for_copy_paste.Sort(
                                             Function(xf As vdFigure, yf As vdFigure) As Integer
@@ -182,7 +183,7 @@ Partial Public Class SchematicsControl
                                                             o = 0
                                                         End If
                                                     Else
-                                                        o = 1
+                                                        o = If(TypeOf xtn Is element, -1, If(TypeOf ytn Is element, 1, 0))
                                                     End If
                                                 Else
                                                     o = 0
