@@ -103,7 +103,7 @@ Partial Public Class SchematicsControl
                     If el.EqTag IsNot Nothing AndAlso el.EqTag.Length > 0 AndAlso el.EqTagColor <> 0 Then Return Drawing.Color.FromArgb(el.EqTagColor)
                 Else
                     Dim sup = TryCast(node, supply)
-                    If sup IsNot Nothing AndAlso sup._EqTag IsNot Nothing AndAlso sup._EqTag.Length > 0 Then Return Drawing.Color.FromArgb(sup._EqTagColor)
+                    If sup IsNot Nothing AndAlso sup._EqTag IsNot Nothing AndAlso sup._EqTag.Length > 0 AndAlso sup._EqTagColor <> 0 Then Return Drawing.Color.FromArgb(sup._EqTagColor)
                 End If
         End Select
         Return Drawing.Color.Empty
