@@ -139,7 +139,7 @@ Partial Public Class SupplySelectionX
                 End If
                 ' The filter is a case-insensitive substring match on the description. An empty
                 ' filter keeps every board.
-                If ToolStripTextBoxFind.Text.Length > 0 AndAlso Not t.Description.ToLower.Contains(ToolStripTextBoxFind.Text.ToLower) Then
+                If ToolStripTextBoxFind.Text.Length > 0 AndAlso t IsNot Nothing AndAlso Not t.Description.ToLower.Contains(ToolStripTextBoxFind.Text.ToLower) Then
                     add = False
                 End If
                 If add Then
