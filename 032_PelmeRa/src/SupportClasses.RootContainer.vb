@@ -161,6 +161,8 @@ Partial Public Class RootContainer
         Next
         ' Runs however the menu is closed, whether by an item click or by dismissing it.
         AddHandler _menu.Closed, AddressOf _schematics_control._zero_description_timer
+        ' Disposed after the close has finished, so any item click still runs first.
+        AddHandler _menu.Closed, Sub(sender, e) _menu.BeginInvoke(New MethodInvoker(AddressOf _menu.Dispose))
         _menu.Show(Cursor.Position)
         Return True
     End Function
