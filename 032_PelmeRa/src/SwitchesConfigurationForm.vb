@@ -124,10 +124,10 @@ Partial Public Class SwitchesConfigurationForm
             Else
                 _current_switch_string &= "Supply "
                 Dim _adjusted_supply As Integer = _switches_configuration_item._supply_index
-                ' "/" gives a Double, which is rounded on assignment. On a three-phase board,
-                ' index 6 gives 6 / 3 + 1 = Supply 3. On a single-phase board, index 2 gives
+                ' "\" divides as integers, discarding the remainder. On a three-phase board,
+                ' index 6 gives 6 \ 3 + 1 = Supply 3. On a single-phase board, index 2 gives
                 ' Supply 3.
-                _adjusted_supply = (_adjusted_supply / _phase_factor) + 1
+                _adjusted_supply = (_adjusted_supply \ _phase_factor) + 1
                 _current_switch_string &= _adjusted_supply.ToString()
             End If
             Me.ConfigurationDataGridView.Rows.Add(New Object() {_current_switch_string, True})
@@ -164,6 +164,7 @@ Partial Public Class SwitchesConfigurationForm
                 Me.ApplyConfigurationButton.Enabled = True
             End If
         End If
+        Me._new_switches_configuration_form.Dispose()
     End Sub
 
 
