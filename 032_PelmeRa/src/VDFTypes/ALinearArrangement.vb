@@ -46,7 +46,7 @@ Namespace VDFTypes
         End Sub
         <Runtime.Serialization.OnDeserializing()>
         Public Sub _deserializing_callback(context As System.Runtime.Serialization.StreamingContext)
-            _prepared = True
+            _prepared = False
         End Sub
         ''' <summary>
         ''' The device lists may not be rebuilt yet at this point. Instead of using them, this
@@ -230,9 +230,11 @@ Namespace VDFTypes
         ''' Nothing.
         ''' </summary>
         Public Sub _expand(idx As UInteger)
-            _fetch_store(idx)
-            _collapsed(idx) = False
-            _reposition(idx)
+            If _collapsed(idx) Then
+                _fetch_store(idx)
+                _collapsed(idx) = False
+                _reposition(idx)
+            End If
         End Sub
         ''' <summary>
         ''' Growing adds empty rows and fresh points, with _store Nothing and _collapsed False.
