@@ -322,6 +322,9 @@ Public Class BusBarTrunkingSection
     End Sub
     Protected Sub _hide_taps_b()
         _tap_label_b.visibility = vdFigure.VisibilityEnum.Invisible
+        For Each _extra In _extra_tap_labels
+            _extra(1).visibility = vdFigure.VisibilityEnum.Invisible
+        Next
     End Sub
     Protected Sub _hide_ways()
         For Each _way As vdFigure In _ways.shapes
@@ -330,6 +333,9 @@ Public Class BusBarTrunkingSection
     End Sub
     Protected Sub _hide_taps()
         _tap_label_a.visibility = vdFigure.VisibilityEnum.Invisible
+        For Each _extra In _extra_tap_labels
+            _extra(0).visibility = vdFigure.VisibilityEnum.Invisible
+        Next
     End Sub
     Protected Sub _show_ways_b()
         For Each _way_b As vdFigure In _ways_b.shapes
@@ -338,6 +344,9 @@ Public Class BusBarTrunkingSection
     End Sub
     Protected Sub _show_taps_b()
         _tap_label_b.visibility = vdFigure.VisibilityEnum.Visible
+        For _i = 0 To _extra_tap_labels.Count - 1
+            _extra_tap_labels(_i)(1).visibility = CType(If(ref.Group._tap_occupied(_i + 1, FeederSide.Two), 0, 1), vdFigure.VisibilityEnum)
+        Next
     End Sub
     Protected Sub _show_ways()
         For Each _way As vdFigure In _ways.shapes
@@ -346,6 +355,9 @@ Public Class BusBarTrunkingSection
     End Sub
     Protected Sub _show_taps()
         _tap_label_a.visibility = vdFigure.VisibilityEnum.Visible
+        For _i = 0 To _extra_tap_labels.Count - 1
+            _extra_tap_labels(_i)(0).visibility = CType(If(ref.Group._tap_occupied(_i + 1, FeederSide.One), 0, 1), vdFigure.VisibilityEnum)
+        Next
     End Sub
     Public Sub _make_taps_appear_b()
         _check_undo()
@@ -941,8 +953,7 @@ Public Class BusBarTrunkingSection
     Protected Sub _move_devices(_dw As Double)
         Dim _temporary_device As LinkedList(Of BaseShape)
 
-        ' Side-two collections are indexed up to _number_ways as well, so they must hold at least
-        ' that many entries.
+        ' Each side's collections are indexed up to that side's own way count.
         For _i As Integer = 0 To _number_ways - 1
             _temporary_device = _devices(_i)
             If Not _temporary_device Is Nothing Then
@@ -956,6 +967,14 @@ Public Class BusBarTrunkingSection
             If Not _temporary_device Is Nothing Then
                 _move_devices_internal(_temporary_device, _dw)
             End If
+            ' Connection points move with the devices so that later attachment uses the shifted
+            ' positions.
+            _devices._connections(_i).x += _dw
+            _conductor_extensions._connections(_i).x += _dw
+            _external_devices._connections(_i).x += _dw
+        Next
+
+        For _i As Integer = 0 To _number_ways_b - 1
             _temporary_device = _devices_b(_i)
             If Not _temporary_device Is Nothing Then
                 _move_devices_internal(_temporary_device, _dw)
@@ -968,13 +987,8 @@ Public Class BusBarTrunkingSection
             If Not _temporary_device Is Nothing Then
                 _move_devices_internal(_temporary_device, _dw)
             End If
-            ' Connection points move with the devices so that later attachment uses the shifted
-            ' positions.
-            _devices._connections(_i).x += _dw
             _devices_b._connections(_i).x += _dw
-            _conductor_extensions._connections(_i).x += _dw
             _conductor_extensions_b._connections(_i).x += _dw
-            _external_devices._connections(_i).x += _dw
             _external_devices_b._connections(_i).x += _dw
         Next
     End Sub
@@ -1067,7 +1081,7 @@ Public Class BusBarTrunkingSection
             _box.AddPoint(New gPoint(_external_devices._connections(_i)))
         Next
 
-        For _i As Integer = 0 To _number_ways - 1
+        For _i As Integer = 0 To _number_ways_b - 1
             _box.AddPoint(New gPoint(_external_devices_b._connections(_i)))
         Next
 
@@ -1075,7 +1089,7 @@ Public Class BusBarTrunkingSection
             _box.AddPoint(New gPoint(_devices._connections(_i)))
         Next
 
-        For _i As Integer = 0 To _number_ways - 1
+        For _i As Integer = 0 To _number_ways_b - 1
             _box.AddPoint(New gPoint(_devices_b._connections(_i)))
         Next
 
@@ -1083,7 +1097,7 @@ Public Class BusBarTrunkingSection
             _box.AddPoint(New gPoint(_conductor_extensions._connections(_i)))
         Next
 
-        For _i As Integer = 0 To _number_ways - 1
+        For _i As Integer = 0 To _number_ways_b - 1
             _box.AddPoint(New gPoint(_conductor_extensions_b._connections(_i)))
         Next
     End Sub
