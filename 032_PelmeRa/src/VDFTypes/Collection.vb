@@ -27,7 +27,7 @@ Namespace VDFTypes
             _prepared = True
         End Sub
         <OnDeserializing> Public Sub _on_deserializing(context As StreamingContext)
-            _prepared = True
+            _prepared = False
         End Sub
         Public Sub _deserialized_handler()
             _prepared = True
