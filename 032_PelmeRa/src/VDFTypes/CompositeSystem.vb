@@ -45,16 +45,19 @@ Namespace VDFTypes
 
         Public Sub New(ByVal cp As CompositeSystem)
             MyBase.New(cp)
-            ' cp._kind must not be Nothing here. That is the case when cp was built with New() and
+            ' cp._kind may be Nothing here. That is the case when cp was built with New() and
             ' SetKind was never called.
-            _kind = CType(cp._kind.Clone, String)
+            If cp._kind IsNot Nothing Then _kind = CType(cp._kind.Clone, String)
             _components = New List(Of Component)
             If cp._components IsNot Nothing Then
                 ' Each component is deep-copied through Clone, so the copy shares no feeders with
                 ' cp. Every entry must be a BaseShape for this loop. A Nothing list on cp yields
                 ' an empty list.
                 For Each shape As BaseShape In cp._components
-                    _components.Add(shape.Clone)
+                    Dim copy = shape.Clone
+                    _components.Add(copy)
+                    Dim feeder = TryCast(copy, DeviceManager)
+                    If feeder IsNot Nothing Then HookEvents(feeder)
                 Next
             End If
         End Sub
