@@ -527,7 +527,7 @@ Partial Public Class CustomFeeder
 	Public Overridable Sub _external_device_connection(ByVal midx As UInt16, Optional ByVal side As FeederSide = FeederSide.One)
         _check_undo()
 		If _external_devices._count > midx Then
-            _external_devices._connections(midx) = _devices._connections(midx)
+            _external_devices._connections(midx) = New gPoint(_devices._connections(midx))
 		End If
     End Sub
 
