@@ -122,7 +122,7 @@ Namespace VDFTypes
 			Dim xf_m As New Matrix
 			Dim scales0 As Vector = _insert_b.ECSMatrix.Properties.Scales
 			Dim ecs_matix_1 As Matrix = _insert_a.ECSMatrix.GetInvertion
-			Dim pt1 As gPoint = _insert_a.InsertionPoint
+			Dim pt1 As New gPoint(_insert_a.InsertionPoint.x, _insert_a.InsertionPoint.y, _insert_a.InsertionPoint.z)
 			xf_m.ScaleMatrix(scales0.x, scales0.y, 1)
 			ecs_matix_1.Offset.x = 0
 			ecs_matix_1.Offset.y = 0
