@@ -415,7 +415,9 @@ Partial Public Class CustomFeeder
     End Sub
 
     Public Overridable Sub MakeStraightAlingment(top As gPoint, Optional AlighOnly As Boolean = False)
-        If CType(CType(ref.Tag, CircuitOM)(0UI).Internal, PolyLine)._underlying_figure_from_source.VertexList.Count > 1 Then
+        Dim _circuit As CircuitOM = TryCast(ref?.Tag, CircuitOM)
+        Dim _conductor As PolyLine = If(_circuit Is Nothing, Nothing, TryCast(_circuit(0UI)?.Internal, PolyLine))
+        If _conductor IsNot Nothing AndAlso _conductor._underlying_figure_from_source.VertexList.Count > 1 Then
             _check_undo()
             Dim _start_point As New gPoint(CType(ref.Tag, CircuitOM)(False))
             Dim _end_point As gPoint = CType(CType(ref.Tag, CircuitOM)(0UI).Internal, PolyLine).StartOnDrawing
