@@ -865,8 +865,8 @@ Namespace VDFTypes
 
             Next
 
-            ' The last entry is measured from the origin of the last way.
-            _d(_number_ways - 1) = Math.Abs(_gp1.x - _ways.shapes(_number_ways - 1).Origin.x)
+            ' The last way has no neighbour after it, so its entry is the way width.
+            _d(_number_ways - 1) = _way_width
 
 
             Return _d
