@@ -40,8 +40,8 @@ Namespace VDFTypes
 
         Public Overrides Sub Undocument()
             MyBase.Undocument()
-            _block.SetUnRegisterDocument(Nothing)
-            _insert.SetUnRegisterDocument(Nothing)
+            If _block IsNot Nothing Then _block.SetUnRegisterDocument(Nothing)
+            If _insert IsNot Nothing Then _insert.SetUnRegisterDocument(Nothing)
         End Sub
 
         Public Overrides Property Layer As vdLayer
