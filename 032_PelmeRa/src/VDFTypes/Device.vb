@@ -493,11 +493,10 @@ Namespace VDFTypes
 #End Region
 
         ''' <summary>
-        ''' Returns a fresh default Device with no state. The copy constructor is the one that
-        ''' copies fields.
+        ''' Returns a copy made with the copy constructor, which copies the fields.
         ''' </summary>
         Public Overrides Function Clone() As BaseShape
-            Return New Device
+            Return New Device(Me)
         End Function
 
         Protected Overridable Sub _set_exent(extent As Double)
