@@ -67,9 +67,10 @@ Namespace VDFTypes
 
                 Update()
 
-                ' Clears the scaled flag and re-arms the prescaler so the next FillShapeEntities
+                ' Clears the scaled flags and re-arms the prescaler so the next FillShapeEntities
                 ' rescales to the new height.
                 _scaled = False
+                _figure_scaled = False
 
                 _put_scale()
 
@@ -285,7 +286,7 @@ Namespace VDFTypes
                         'make visible if we are the
                         'first object to be drawn from the SwitchBoardOM
                         If Not _c.Group._acting_extension Then
-                            If CType(_c.TreeNode, element).type <> 3 Then
+                            If TypeOf _c.TreeNode Is element AndAlso CType(_c.TreeNode, element).type <> 3 Then
                                 _dw = 4
                                 Dim _make_vis As Boolean = True
                                 Dim _sb As SwitchBoardOM = TryCast(_c.TreeNode.Tag, SwitchBoardOM)
@@ -314,7 +315,7 @@ Namespace VDFTypes
             'condition to remove the number of horizontal lines
             Dim _tp As Integer = 3
 
-            If Not [ref].TreeNode Is Nothing AndAlso
+            If Not [ref] Is Nothing AndAlso Not [ref].TreeNode Is Nothing AndAlso
                        TypeOf [ref].TreeNode Is element Then _tp = CType([ref].TreeNode, element).type
 
             If Not _do_min Then
@@ -380,7 +381,7 @@ Namespace VDFTypes
 
         Protected Sub _scale()
             'scale the figure to the standard height
-            If Not BoundingBox.IsEmpty Then
+            If Not _insert.Block.BoundingBox.IsEmpty Then
                 Dim _bbh As Double = _insert.Block.BoundingBox.Height
                 'get only the height of the bounding box
                 Dim _bbw = _insert.Block.BoundingBox.Width
