@@ -56,13 +56,13 @@ Namespace VDFTypes
                     r.y = _insert_box.Max.y + _label_box.Height / 2 - _label_box.Min.y
                     r.x = _insert_box.MidPoint.x - _label_box.MidPoint.x
                 Case GetType(Layouts.Algo.Top)
-                    r.y = _insert_box.Max.y - _label_box.Height / 2 - _label_box.Max.y
+                    r.y = _insert_box.Min.y - _label_box.Height / 2 - _label_box.Max.y
                     r.x = _insert_box.MidPoint.x - _label_box.MidPoint.x
                 Case GetType(Layouts.Algo.Right)
                     r.x = _insert_box.Min.x - _label_box.Width / 2 - _label_box.Max.x
                     r.y = _insert_box.MidPoint.y - _label_box.MidPoint.y
                 Case GetType(Layouts.Algo.Left)
-                    r.x = _insert_box.Min.x + _label_box.Width / 2 - _label_box.Min.x
+                    r.x = _insert_box.Max.x + _label_box.Width / 2 - _label_box.Min.x
                     r.y = _insert_box.MidPoint.y - _label_box.MidPoint.y
             End Select
             Return r
