@@ -462,7 +462,7 @@ Partial Public Class FeederPair
             _conductor_extensions = _default_devices(_number_ways, side)
 
         ElseIf side = FeederSide.Two Then
-            _conductor_extensions_b = _default_devices(_number_ways, side)
+            _conductor_extensions_b = _default_devices(_number_ways_b, side)
         End If
 
     End Sub
