@@ -96,6 +96,7 @@ Namespace VDFTypes
             Else
                 _apply_hatch_rectangle = AddressOf _do_nothing
             End If
+            IsSpareLL = cp.IsSpareLL
             If cp._label_one IsNot Nothing Then
                 _apply_label_pen_color = AddressOf _apply_label_pen_color_internal
             Else
@@ -390,12 +391,12 @@ Namespace VDFTypes
             ' text.
             If DC Then
                 If _label_one IsNot Nothing Then
-                    _label_one.TextString = way_pref & _label_one.TextString.Replace(GlobalData.PhaseLabelL1_DEF, "")
-                    _label_one.TextString = way_pref & _label_one.TextString.Replace(GlobalData.PhaseLabelL2_DEF, "")
+                    _label_one.TextString = _label_one.TextString.Replace(GlobalData.PhaseLabelL1_DEF, "")
+                    _label_one.TextString = _label_one.TextString.Replace(GlobalData.PhaseLabelL2_DEF, "")
                     _label_one.TextString = way_pref & _label_one.TextString.Replace(GlobalData.PhaseLabelL3_DEF, "")
                 ElseIf _label_one_reduced IsNot Nothing Then
-                    _label_one_reduced._t = way_pref & _label_one_reduced._t.Replace(GlobalData.PhaseLabelL1_DEF, "")
-                    _label_one_reduced._t = way_pref & _label_one_reduced._t.Replace(GlobalData.PhaseLabelL2_DEF, "")
+                    _label_one_reduced._t = _label_one_reduced._t.Replace(GlobalData.PhaseLabelL1_DEF, "")
+                    _label_one_reduced._t = _label_one_reduced._t.Replace(GlobalData.PhaseLabelL2_DEF, "")
                     _label_one_reduced._t = way_pref & _label_one_reduced._t.Replace(GlobalData.PhaseLabelL3_DEF, "")
                 End If
 
