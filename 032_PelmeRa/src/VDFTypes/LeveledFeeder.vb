@@ -186,6 +186,7 @@ Public Class LeveledFeeder
                     For Each l As BaseShape In _l._conductor_extensions(lindex)
                         l._set_color(color, False)
                     Next
+                    lindex += 1
                 Next
             Else
                 MyBase._set_way_color(color, index, number, side)
@@ -1029,14 +1030,14 @@ Public Class LeveledFeeder
         End If
     End Sub
     ''' <summary>
-    ''' Same ByRef contract as _existing_cpd_position. _label_properties is filled only on the base
-    ''' path.
+    ''' Same ByRef contract as _existing_cpd_position. _label_properties is passed on both the level
+    ''' path and the base path.
     ''' </summary>
     Public Overrides Sub _remove_cpd(index As UShort, ByRef lindex As Object, Optional side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
         Dim foo As Integer
         If ref?.Group IsNot Nothing Then
             Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_cpd(foo, lindex, side) Else MyBase._remove_cpd(index, lindex, side, _label_properties)
+            If _level IsNot Nothing Then _level._remove_cpd(foo, lindex, side, _label_properties) Else MyBase._remove_cpd(index, lindex, side, _label_properties)
         End If
     End Sub
     Public Overrides Sub _remove_rcd(index As UShort, ByRef lindex As Object, Optional side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
