@@ -81,18 +81,18 @@ Namespace VDFTypes
             RemoveHandler _ways_b.Deserialized, AddressOf _deserialized_callback_ways_b_0
         End Sub
         Public Sub _deserialized_callback_external_devices_b_0(o As LinearArrangement)
+            RemoveHandler _external_devices_b.Deserialized, AddressOf _deserialized_callback_external_devices_b_0
             _external_devices_b = New DeprecatedIncomerArrangement(_external_devices_b, True)
             _hook_external_devices_b()
-            RemoveHandler _external_devices.Deserialized, AddressOf _deserialized_callback_external_devices_b_0
         End Sub
         Public Sub _deserialized_callback_conductor_extensions_b_0(o As LinearArrangement)
             _conductor_extensions_b = New DeprecatedIncomerArrangement(_conductor_extensions_b, True)
             RemoveHandler _conductor_extensions_b.Deserialized, AddressOf _deserialized_callback_conductor_extensions_b_0
         End Sub
         Public Sub _deserialized_callback_devices_b_0(o As LinearArrangement)
+            RemoveHandler _devices_b.Deserialized, AddressOf _deserialized_callback_devices_b_0
             _devices_b = New DeprecatedIncomerArrangement(_devices_b, True)
             _hook_devices_b()
-            RemoveHandler _devices.Deserialized, AddressOf _deserialized_callback_devices_b_0
         End Sub
         ''' <summary>
         ''' Version 1 streams already hold IncomerArrangement instances, so no conversion callback
