@@ -180,6 +180,7 @@ Namespace VDFTypes
             Dim l = _coupled_devices_b(0)
             If _find_device(Of Cable)(l, lindex, _label_properties) Then
                 _remove_coupled_device_internal(_coupled_devices_b, lindex, AddressOf _unhook_device_next)
+                result = True
             End If
             Return result
         End Function
