@@ -210,7 +210,7 @@ Namespace VDFTypes
     With CType(ref.Group, SwitchBoardOM)
      ' Acts only while an active supply index is set, meaning 0 or more.
      If .ActiveSupplyIndex >= 0 Then
-      _remove_conductor(.ActiveSupplyIndex, lindex)
+      Return _remove_conductor(.ActiveSupplyIndex, lindex)
      End If
     End With
    End If
@@ -218,7 +218,7 @@ Namespace VDFTypes
 
   Public Function _remove_conductor_other_source(supply_index As UInteger, ByRef lindex As UInteger) As Boolean
    If ref?.Group IsNot Nothing Then
-    _remove_conductor(supply_index, lindex)
+    Return _remove_conductor(supply_index, lindex)
    End If
 
   End Function
@@ -237,7 +237,9 @@ Namespace VDFTypes
    _check_undo()
    Dim sb = ref.Group
    If _label Is Nothing OrElse sb Is Nothing Then Exit Sub
-   _apply_conductor_label(_label, sb.Switchboards.IndexOf(sb))
+   Dim supply = sb.Switchboards.IndexOf(sb)
+   If supply < 0 Then Exit Sub
+   _apply_conductor_label(_label, supply)
   End Sub
 
   Private Sub _apply_conductor_label(_label As String, _index As UInteger)
