@@ -41,7 +41,7 @@ Namespace VDFTypes
             Dim list_indexes As New List(Of Integer)
             For Each _device As Device In _external_devices._devices(index)
                 ' i_device > 0 skips the first entry, so it is never removed.
-                If i_device > 0 AndAlso Not TypeOf _device Is Bridge AndAlso Not TypeOf _device Is EmptyDevice AndAlso Not Device.IsSpecialDevice(_device) Then list_indexes.Add(i_device)
+                If i_device > 0 AndAlso Not TypeOf _device Is Bridge AndAlso Not TypeOf _device Is EmptyDevice AndAlso Not Device.IsSpecialDevice(_device) Then list_indexes.Insert(0, i_device)
                 i_device += 1
             Next
             For Each _index In list_indexes
@@ -114,13 +114,13 @@ Namespace VDFTypes
             End If
         End Sub
         ''' <summary>
-        ''' Returns the label properties of the side-one SpecialDeviceOne, or Nothing if there is
+        ''' Returns the label properties of the side-two SpecialDeviceOne, or Nothing if there is
         ''' none.
         ''' </summary>
         Function _get_special_device_one_label_one() As LabelProperties
             Dim _lindex
             Dim _prop As LabelProperties
-            If Receiver._find_device(Of SpecialDeviceOne)(_external_devices(0), _lindex, _prop) Then
+            If Receiver._find_device(Of SpecialDeviceOne)(_external_devices_b(0), _lindex, _prop) Then
                 Return _prop
             Else
                 Return Nothing
@@ -650,7 +650,7 @@ Namespace VDFTypes
             Dim _devices = _external_devices(0)
             ' Connections are reset without raising events before the padding is removed.
             _reset_connections_suppress_event(0, FeederSide.One)
-            For i = 0 To _external_devices(0).Count - 1
+            For i = _external_devices(0).Count - 1 To 0 Step -1
                 Dim _device = _devices(i)
                 If TypeOf _device Is SupplyPadding Then
                     _external_devices._remove_device_at_q(0, i)
