@@ -296,12 +296,16 @@ Namespace VDFTypes
                         br._set_color(c)
                     Next
                 Next
-                For Each br As BaseShape In Me._coupled_devices_a(0)
-                    br._set_color(c)
-                Next
-                For Each br As BaseShape In Me._coupled_devices_b(0)
-                    br._set_color(c)
-                Next
+                If Me._coupled_devices_a IsNot Nothing Then
+                    For Each br As BaseShape In Me._coupled_devices_a(0)
+                        br._set_color(c)
+                    Next
+                End If
+                If Me._coupled_devices_b IsNot Nothing Then
+                    For Each br As BaseShape In Me._coupled_devices_b(0)
+                        br._set_color(c)
+                    Next
+                End If
             End If
         End Sub
         Public Function getIncomerDevicesForSingleLineDB() As List(Of Object)
