@@ -71,6 +71,7 @@ Public Class ProtectiveDevice
     ''' </summary>
     Public Property Price As Double
         Get
+            If _block Is Nothing Then Return 0.0#
             Dim _price_attribute = _block.XProperties.FindName("Price")
             If _price_attribute IsNot Nothing Then
                 If Properties.ContainsKey("Price") = False Then Properties.Add("Price", _block.XProperties.FindName("Price").PropValue)
@@ -79,6 +80,7 @@ Public Class ProtectiveDevice
             Return 0.0#
         End Get
         Set(value As Double)
+            If _block Is Nothing Then Return
             Dim _price_attribute = _block.XProperties.FindName("Price")
             If _price_attribute IsNot Nothing Then
                 If Properties.ContainsKey("Price") = False Then
