@@ -1440,7 +1440,7 @@ Namespace VDFTypes
             Dim lindex, _label_properties
             _find_and_remove_device(Of Incomer)(lindex, _label_properties)
             Dim _incomer_cpd As Incomer = New Incomer(d._block.Name)
-            _contact._install_device(_incomer_cpd, lindex - 1)
+            install_contact_device_at(_incomer_cpd, lindex)
             _incomer_cpd._apply_properties_label_one(_label_properties)
             _reposition_contact_devices()
             Update()
