@@ -212,6 +212,7 @@ Namespace VDFTypes
                     ' the circle touches the ways.
                     _circle.Origin.y -= 0.1
                     _supply_circles.Add(_circle)
+                    _connect_handler_supply_circle(_circle)
                     Dim _line_ As New TransferSwitchLine
                     ' p1 is the point on the supply circle nearest the distribution center. p2 is
                     ' limited to the arc from 0 to π, so every line meets the distribution circle
@@ -220,7 +221,7 @@ Namespace VDFTypes
                     Dim _p2 = Globals.ArcNearestTo(_distribution_circle.Origin, TransferSwitchCircle._radius, 0, Math.PI, _p1)
                     _line_._append_vertex(_p1)
                     _line_._append_vertex(_p2)
-                    _check_line_type(i, _line_)
+                    _check_line_type(i \ _step, _line_)
                     _supply_lines.Add(_line_)
                 Next
             End If
