@@ -292,6 +292,8 @@ Partial Public Class PanelControl
 
         Dim _potential_panels As New List(Of StandardPanel)
 
+        If _panels Is Nothing Then Return Nothing
+
         For Each _panel_treated In _panels
             If _panel_treated IsNot Nothing AndAlso _boxes_overlapping(_panel_treated.BoundingBox, _bx) Then Return _panel_treated
         Next
@@ -521,6 +523,7 @@ Partial Public Class PanelControl
 
     Protected Sub _begin_elongation()
         DirectCast(_selection, StandardPanel)._begin_elongation()
+        _lastp = _olp
         _hook_elongation_events()
     End Sub
 
@@ -606,7 +609,7 @@ Partial Public Class PanelControl
         Return _menu
     End Function
     Protected Sub _handle_right_click(ByVal sender As Object, ByVal e As MouseEventArgs)
-        _create_panel_control_menu(e.Location).Show(e.Location)
+        _create_panel_control_menu(e.Location).Show(vdfBaseControl.PointToScreen(e.Location))
     End Sub
 
     ''' <summary>
@@ -703,7 +706,7 @@ Partial Public Class PanelControl
     ''' <summary>
     ''' Path.GetFullPath resolves the relative path against the process's current directory, not
     ''' the application folder. Each block is cloned before adding; the originals stay in the
-    ''' temporary component's document.
+    ''' temporary component's document, which is disposed at the end.
     ''' </summary>
     Protected Sub _load_blocks()
         Dim _component As New vdDocumentComponent()
@@ -719,10 +722,13 @@ Partial Public Class PanelControl
             _block_copy = CType(_block.Clone(Nothing), vdBlock)
             Me.vdfBaseControl.ActiveDocument.Blocks.Add(_block_copy)
         Next
+
+        _component.Dispose()
     End Sub
     Protected Sub _unhook_neutral_events()
         RemoveHandler vdfBaseControl.MouseDown, AddressOf _mouse_down
         RemoveHandler vdfBaseControl.MouseMove, AddressOf _mouse_move_neutral
+        RemoveHandler vdfBaseControl.KeyDown, AddressOf _key_down_neutral
     End Sub
     Protected Sub _hook_neutral_events()
         AddHandler vdfBaseControl.MouseDown, AddressOf _mouse_down
@@ -830,7 +836,9 @@ Partial Public Class PanelControl
         If _upward_direction Then
             _y = _box.Max.y + _panel_paddings
         Else
-            _y = _box.Min.y - _panel_paddings
+            ' The new panel is not drawn yet, so its box is still empty; a stacked panel is as high
+            ' as the one it stacks on.
+            _y = _box.Min.y - _panel_paddings - _box.Height
         End If
 
         _new_panel.Update()
@@ -863,6 +871,7 @@ Partial Public Class PanelControl
                     If _found_top_panel Or Not _m < _y Then
                         _top_panel = _other_panel
                         _y = _m
+                        _found_top_panel = False
                     End If
                 Next
             Else
@@ -873,6 +882,7 @@ Partial Public Class PanelControl
                     If _found_top_panel Or Not _m > _y Then
                         _top_panel = _other_panel
                         _y = _m
+                        _found_top_panel = False
                     End If
                 Next
             End If
@@ -1059,6 +1069,8 @@ Partial Public Class PanelControl
         Dim _panel As Object
 
         _check_undo()
+
+        If _panels Is Nothing OrElse _panels.Length = 0 Then Exit Sub
 
         _num_panels = _panels.Length
         _last_panel_index = _num_panels - 1
