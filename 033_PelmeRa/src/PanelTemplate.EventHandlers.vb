@@ -355,8 +355,18 @@ Partial Public Class PanelTemplate
 
 
         Dim found As Boolean = False
-        ' Changes go into XMLDoc, which was loaded once when the form opened, and that whole
+        ' Changes go into XMLDoc, which is reloaded from path here, and that whole
         ' document is written back to path.
+        Try
+            XMLDoc.Load(path)
+        Catch ex As Exception
+            If lang = "_en" Then
+                MessageBox.Show("Error: " & ex.Message)
+            Else
+                MessageBox.Show("Σφάλμα: " & ex.Message)
+            End If
+            Exit Sub
+        End Try
         For Each nd As XmlNode In XMLDoc.DocumentElement.ChildNodes
             If nd.Name = NODE Then
                 If nd.Attributes("name").Value.ToUpper = ListBox1.SelectedItem.ToUpper Then
@@ -589,7 +599,9 @@ Partial Public Class PanelTemplate
         If CType(sender, Panel).Tag = 1 Then
             Dim brush As Color = Color.Lime
             If sender Is PanelIncomerDown Or sender Is PanelIncomerUp Then brush = Color.Red
-            e.Graphics.DrawRectangle(New Pen(brush, 5), CType(sender, Panel).ClientRectangle)
+            Using p As New Pen(brush, 5)
+                e.Graphics.DrawRectangle(p, CType(sender, Panel).ClientRectangle)
+            End Using
         End If
     End Sub
 
@@ -659,7 +671,9 @@ Partial Public Class PanelTemplate
             Dim brush As Color = Color.Lime
             If sender Is PanelIncomerDBDown Or sender Is PanelIncomerDBUp Or sender Is PanelIncomerDBInDownLeft Or _
             sender Is PanelIncomerDBInDownRight Or sender Is PanelIncomerDBInUpLeft Or sender Is PanelIncomerDBInUpRight Then brush = Color.Red
-            e.Graphics.DrawRectangle(New Pen(brush, 5), CType(sender, Panel).ClientRectangle)
+            Using p As New Pen(brush, 5)
+                e.Graphics.DrawRectangle(p, CType(sender, Panel).ClientRectangle)
+            End Using
         End If
     End Sub
 
