@@ -220,7 +220,7 @@ Partial Public Class PanelTemplate
                 Try
                     hs.Add("Earth_End", CBool(xmlNode.Attributes.GetNamedItem("Earth_End").Value))
                 Catch ex As Exception
-                    hs.Add("Earth_End", True)
+                    hs.Add("Earth_End", False)
                     Dim x As XmlAttribute = XMLDoc.CreateAttribute("Earth_End")
                     x.Value = "False"
                     xmlNode.Attributes.Append(x)
@@ -283,7 +283,11 @@ Partial Public Class PanelTemplate
             ' NumericUpDown.Value throws if the stored number lies outside the control's
             ' Minimum..Maximum range. That drops the whole first block into ResetToDefaults.
             Me.NumericUpDown5.Value = CInt(xmlNode.Attributes.GetNamedItem("Earth_Modules").Value)
-            Me.CheckBox7.Checked = CBool(xmlNode.Attributes.GetNamedItem("DrawLastSpaces").Value)
+            Try
+                Me.CheckBox7.Checked = CBool(xmlNode.Attributes.GetNamedItem("DrawLastSpaces").Value)
+            Catch ex As Exception
+                Me.CheckBox7.Checked = True
+            End Try
         Catch ex As Exception
             Me.ResetToDefaults()
         End Try
