@@ -51,9 +51,11 @@ Public Class Shape
         End Sub
         Public Overrides Function Undo() As Boolean
             _apply_old_fields()
+            Return True
         End Function
         Public Overrides Function Redo() As Boolean
             _apply_old_fields()
+            Return True
         End Function
         ''' <summary>
         ''' Verify is given shape object, is one handled by this undo record.
@@ -150,10 +152,10 @@ Public Class Shape
         _undo_history._update_actions_id_for_undo(actions_id)
     End Sub
     Public Function Redo() As Boolean Implements ElectricalOMCommon.Undo.IUndoRedo.Redo
-        _undo_history.Redo()
+        Return _undo_history.Redo()
     End Function
     Public Function Undo() As Boolean Implements ElectricalOMCommon.Undo.IUndoRedo.Undo
-        _undo_history.Undo()
+        Return _undo_history.Undo()
     End Function
     ''' <summary>
     ''' Start recording of undo and redo actions.
