@@ -84,10 +84,11 @@ Public Class SmallerPanel
         Dim _old_slots = Me._slots.Clone
         Dim _old_spares = Me._spares.Clone
         Dim _new_length = _length_for_paring(_index, Me._slots.Length)
+        Dim _offset As Integer = If(Me._reversed_direction, CInt(Me._slots.Length - _new_length), 0)
         Me._resize_for_paring(_new_length)
-        For i As Integer = Me._start_index_for_paring(True) To Me._stop_index_for_paring(True) Step Me._step_for_paring(True)
-            Me._slots(i) = _old_slots(i)
-            Me._spares(i) = _old_spares(i)
+        For i As Integer = CInt(_new_length) - 1 To 0 Step -1
+            Me._slots(i) = _old_slots(i + _offset)
+            Me._spares(i) = _old_spares(i + _offset)
         Next
         ' Scaling and re-placing are needed after resizing so the figure and the occupant
         ' positions match the new slot count.
@@ -102,7 +103,7 @@ Public Class SmallerPanel
         Dim _stop_ = _stop_index_for_paring()
         ' Scans from the far end toward the start, in slot direction, and stops at the first
         ' occupied slot. When no slot is occupied, the loop runs out and _for_index ends one step
-        ' beyond _stop_.
+        ' beyond _stop_; it is then set back to _stop_ so that no slot remains.
         For _for_index = _start To _stop_ Step _step
             If Me._slots(_for_index) IsNot Nothing Then
                 ' Stepping back gives the index just past the last occupied slot. With 8 slots and
@@ -112,6 +113,9 @@ Public Class SmallerPanel
                 Exit For
             End If
         Next
+        If _for_index = _stop_ + _step Then _for_index = CInt(_stop_)
+        ' Reversed, with slot 0 occupied, stepping back gives -1: nothing is trimmed.
+        If _for_index < 0 Then Exit Sub
         Me._pare_down_internal(_for_index)
     End Sub
 
