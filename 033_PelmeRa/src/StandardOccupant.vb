@@ -152,7 +152,7 @@ Public Class StandardOccupant
         _update() 'XYZ Update after scaling
 
         Me._insert.Update()
-        Me._inner_label.Update()
+        Me._outer_label.Update()
         Dim _panel_insert_bb As Box = Me._insert.BoundingBox
         Dim _label_bb As Box = Me._outer_label.BoundingBox
         Dim _insertion_from_box_min = _panel_insert_bb.Min.y
