@@ -155,7 +155,7 @@ Public Class StandardPanel
         Dim _src As vdMText() = _cp._labels
         ReDim Preserve _labels(_src.Length - 1)
         For _i = 0 To _labels.Length - 1
-            _labels(_i) = _src(_i).Clone(Nothing)
+            If _src(_i) IsNot Nothing Then _labels(_i) = _src(_i).Clone(Nothing)
         Next
     End Sub
     Overrides Sub _mirror(_cp As Shape)
@@ -164,6 +164,8 @@ Public Class StandardPanel
         ' Array.Clone copies references, so both panels share the same occupant objects.
         Me._slots = _shp._slots.Clone()
         Me._spares = _shp._spares.Clone()
+        Me._number_of_modules = _shp._number_of_modules
+        Me._reversed_direction = _shp._reversed_direction
         _mirror_labels(_cp)
     End Sub
 
@@ -825,7 +827,7 @@ Public Class StandardPanel
                 _slot_ind = _slot_index + 1
             Loop
         End If
-        For _i As Integer = _slot_index To _actual_slot_index Step -1
+        For _i As Integer = _slot_index To _actual_slot_index - (_slots_required - 1) Step -1
             If _slots(_i) IsNot Nothing Then
                 _actual_slots_required += 1
             End If
