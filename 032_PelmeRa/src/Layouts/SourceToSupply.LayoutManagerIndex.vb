@@ -70,13 +70,13 @@ Namespace Layouts
 		End Sub
 		''' <summary>
 		''' The index is written into the active switchboard's table at this board's position. If Me
-		''' is not in that list, slot 0 is written instead.
+		''' is not in that list, nothing is changed.
 		''' </summary>
 		Public Sub _reset_index_for_supply(ByVal _index As UInteger, ByVal _supply As Global.PelmeRa.Primitives.LayoutOM) Implements Global.PelmeRa.Primitives.SwitchBoardOM._reset_index_for_supply
 			_check_undo()
 			Dim _this_switchboard As SourceToSupply(Of SourceType, ContainerType) = ActiveSwitchboard
 			Dim _i_switchboard = _this_switchboard._switchboards.IndexOf(Me)
-			If _i_switchboard < 0 Then _i_switchboard = 0
+			If _i_switchboard < 0 Then Exit Sub
 			_this_switchboard._supplies_indices(_i_switchboard) = _index
 		End Sub
 
