@@ -538,4 +538,27 @@ Public Class EditingTests
             End Sub)
     End Sub
 
+    ''' <summary>Insert JB in-between: the junction box's feeder takes the route the circuit's feeder had from the board, and the circuit gets its own feeder from the junction box.</summary>
+    <Fact>
+    Public Sub JunctionBoxInBetweenTakesTheCircuitsRoute()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim board = CType(net.SinglePhase.Parent, db)
+                Dim route = Function(node As element) CType(CType(node.Tag, PelmeRa.Primitives.CircuitOM).Conductor(0).Internal, PelmeRa.Primitives.PolyOM).Vertexes().Cast(Of MiviTro.Geometry.Vertex)().Select(Function(v) Math.Round(v.x, 3) & "," & Math.Round(v.y, 3)).ToList()
+                Dim before = route(net.SinglePhase)
+                project.TreeView1.SelectedNode = net.SinglePhase
+                Click(project, "InsertJBInbetweenToolStripMenuItem_Click", "InsertJBInbetweenToolStripMenuItem", texts)
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+
+                Dim jb = Assert.IsType(Of db)(board.Nodes(1))
+                Dim jbRoute = route(jb)
+                If jbRoute.First() <> before.First() Then jbRoute.Reverse()
+                Assert.Equal(before, jbRoute)
+                Assert.NotEqual(before, route(net.SinglePhase))
+            End Sub)
+    End Sub
+
 End Class
