@@ -355,8 +355,8 @@ Namespace Ordering
 
         ''' <summary>
         ''' Puts x first only when the gap from x's right edge to y's left edge is more than
-        ''' _padding. Example: x.Max.x 4, _padding 0.5, y.Min.x 4.8 gives 4.5 &lt; 4.8, so -1. With
-        ''' y.Min.x 4.3 neither branch holds, and the tie-break decides.
+        ''' _padding, and returns 1 in the mirror case. Example: x.Max.x 4, _padding 0.5, y.Min.x 4.8
+        ''' gives 4.5 &lt; 4.8, so -1. With y.Min.x 4.3 neither branch holds, and the tie-break decides.
         ''' </summary>
         <Serializable()> _
         Public Class LRAutoCompare
@@ -369,9 +369,10 @@ Namespace Ordering
             Public Function Compare(ByVal x As ComparableBaseOM, ByVal y As ComparableBaseOM) As Integer Implements System.Collections.Generic.IComparer(Of ComparableBaseOM).Compare
                 Dim x_box As Box = x.BoundingBox
                 Dim y_box As Box = y.BoundingBox
+                If CBool(_same_object(x, y)) Then Return 0
                 If x_box.Max.x + _padding < y_box.Min.x Then
                     Return -1
-                ElseIf x_box.Max.x > y_box.Min.x Then
+                ElseIf y_box.Max.x + _padding < x_box.Min.x Then
                     Return 1
                 Else
                     Return CType(x, IComparable(Of BaseOM)).CompareTo(CType(y, BaseOM))
@@ -468,8 +469,8 @@ Namespace Ordering
         End Class
 
         ''' <summary>
-        ''' y's left edge is shifted left by PaddingX. Example: x.Min.x 2.0 and y.Min.x 2.05 give
-        ''' 2.0 &gt; 1.95, so 1.
+        ''' Left edges that differ by PaddingX or less go to the tie-break. Example: x.Min.x 1.8 and
+        ''' y.Min.x 2.0 give 1.8 &lt; 1.9, so -1, while 2.0 against 2.05 goes to the tie-break.
         ''' </summary>
         <Serializable()> _
         Public Class LLCompare
@@ -477,9 +478,10 @@ Namespace Ordering
             Public Function Compare(ByVal x As ComparableBaseOM, ByVal y As ComparableBaseOM) As Integer Implements System.Collections.Generic.IComparer(Of ComparableBaseOM).Compare
                 Dim x_box As Box = x.BoundingBox
                 Dim y_box As Box = y.BoundingBox
+                If CBool(_same_object(x, y)) Then Return 0
                 If x_box.Min.x < y_box.Min.x - PaddingX Then
                     Return -1
-                ElseIf x_box.Min.x > y_box.Min.x - PaddingX Then
+                ElseIf x_box.Min.x - PaddingX > y_box.Min.x Then
                     Return 1
                 Else
                     Return CType(x, IComparable(Of BaseOM)).CompareTo(CType(y, BaseOM))
@@ -508,7 +510,7 @@ Namespace Ordering
         End Class
 
         ''' <summary>
-        ''' y's bottom edge is lowered by PaddingY before comparing x's bottom edge against it.
+        ''' Bottom edges that differ by PaddingY or less go to the tie-break.
         ''' </summary>
         <Serializable()> _
         Public Class DDCompare
@@ -516,9 +518,10 @@ Namespace Ordering
             Public Function Compare(ByVal x As ComparableBaseOM, ByVal y As ComparableBaseOM) As Integer Implements System.Collections.Generic.IComparer(Of ComparableBaseOM).Compare
                 Dim x_box As Box = x.BoundingBox
                 Dim y_box As Box = y.BoundingBox
+                If CBool(_same_object(x, y)) Then Return 0
                 If x_box.Min.y < y_box.Min.y - PaddingY Then
                     Return -1
-                ElseIf x_box.Min.y > y_box.Min.y - PaddingY Then
+                ElseIf x_box.Min.y - PaddingY > y_box.Min.y Then
                     Return 1
                 Else
                     Return CType(x, IComparable(Of BaseOM)).CompareTo(CType(y, BaseOM))
