@@ -205,6 +205,11 @@ Namespace Layouts
 
 
                             End If
+                        Else
+                            circ._circuit.IsManualMode = False
+                            If layoutcircuit IsNot Nothing Then
+                                layoutcircuit._remove_conductor_padding(Me, circ._index)
+                            End If
                         End If
                     End If
                 End If
