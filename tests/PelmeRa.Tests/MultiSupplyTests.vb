@@ -41,6 +41,26 @@ Public Class MultiSupplyTests
             End Sub)
     End Sub
 
+    ''' <summary>A three-phase switchboard is not offered the single-phase board beside it as a supply.</summary>
+    <Fact>
+    Sub ThreePhaseBoardIsNotOfferedASinglePhaseBoard()
+        Ui.Run(
+            Sub()
+                Dim host As New TestMain
+                Dim root = host.Open()
+                Dim board As db = Nothing
+                Dim s = SchematicJobTests.BuildNetwork(root, board, type:=3)
+                Dim id = root.DisableRedraw()
+                Dim beside As New db With {.Text = "DB1", .type = 0, ._ways_value = 0, .useCPD = False}
+                s.Nodes.Add(beside)
+                beside.Nodes.Add(New element With {.Text = "FC", .useCPD = False, .kind = "1000"})
+                root.EnableRedraw(id, True)
+                Application.DoEvents()
+                Assert.True(CType(beside.ExtendedTag, Primitives.GroupOM)._single_ph())
+                Assert.DoesNotContain(CType(beside.ExtendedTag, Primitives.ComparableBaseOM), root._available_supplies(CType(board.ExtendedTag, Primitives.GroupOM)))
+            End Sub)
+    End Sub
+
     ''' <summary>The project window's copy of a board node for the board's copy under another supply.</summary>
     Private Shared Sub CopyBoard(node As Tree.TreeNode, ByRef out As Tree.TreeNode)
         Dim b = CType(node, db)
