@@ -404,6 +404,7 @@ Partial Public Class RootContainer
 
 		Dim base_shape As BaseShape
 
+		Dim _frozen As Boolean = False
 		Try
 			' The active layer's objects are cached between moves; a failed pick clears the cache
 			' so the next move reloads it.
@@ -411,9 +412,12 @@ Partial Public Class RootContainer
 				Me._ActiveLayersEntities = Me._doc.ActiveLayer.GetReferenceObjects()
 			End If
 			Me._doc.FreezeEntityDrawEvents.Push(True)
+			_frozen = True
 			Me._doc.ActiveLayOut.GetInnerEntitiesListFromPoint(_ActiveLayersEntities, mouse_loc, 5, entities, entities_matrix, True)
+			_frozen = False
 			Me._doc.FreezeEntityDrawEvents.Pop()
 		Catch ex As Exception
+			If _frozen Then Me._doc.FreezeEntityDrawEvents.Pop()
 			Me._ActiveLayersEntities = Nothing
 			Return
 		End Try
