@@ -365,6 +365,7 @@ Partial Public Class RootContainer
         _copy_for_undo()
         _check_undo_ties()
         Dim _new_board As Primitives.SwitchBoardOM = Nothing
+        Dim _failed As Boolean
         ' The whole install is one chain edit. The new board counts as made in it, and tie
         ' sections record their neighbours once, after all steps.
         _begin_chain_edit()
@@ -386,8 +387,16 @@ Partial Public Class RootContainer
             _move_on_beyond(_new_board, _first.EndA, _far, _upright, _after)
             _settle_new_ties(New TieConnection() {_first, _second}, False)
             _clear_rows_under(New Primitives.SwitchBoardOM() {_new_board.ActiveSwitchboard})
+        Catch
+            _failed = True
+            Throw
         Finally
             _end_chain_edit()
+            If _failed Then
+                TreeView._RaiseNeedsEndUndo(_undo)
+                EnableRedraw(_rd, True)
+                _schematics_control._main.Cursor = System.Windows.Forms.Cursors.Default
+            End If
         End Try
 
         ' The new board is selected only when its node is attached to a tree view.
@@ -447,6 +456,7 @@ Partial Public Class RootContainer
         TreeView._RaiseNeedsBeginUndo("Connect by tie", True, _undo)
         _copy_for_undo()
         _check_undo_ties()
+        Dim _failed As Boolean
         _begin_chain_edit()
         Try
             _sb.Orphaned = False
@@ -460,8 +470,16 @@ Partial Public Class RootContainer
             ' tie.
             _remove_disconnected_supply(_tie.EndB.ActiveSwitchboard, _supply_board, _supply_node)
             _settle_new_ties(New TieConnection() {_tie}, False)
+        Catch
+            _failed = True
+            Throw
         Finally
             _end_chain_edit()
+            If _failed Then
+                TreeView._RaiseNeedsEndUndo(_undo)
+                EnableRedraw(_rd, True)
+                _schematics_control._main.Cursor = System.Windows.Forms.Cursors.Default
+            End If
         End Try
 
 
