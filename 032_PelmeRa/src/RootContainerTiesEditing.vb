@@ -45,6 +45,7 @@ Partial Public Class RootContainer
         TreeView._RaiseNeedsBeginUndo("Connect into tie", True, _undo)
         _copy_for_undo()
         _check_undo_ties()
+        Dim _failed As Boolean
         _begin_chain_edit()
         Try
             _b.Orphaned = False
@@ -61,8 +62,16 @@ Partial Public Class RootContainer
             'carry the old tie's cable over to the two new ties
             _split_tie(_tie, _t1, _t2, _end_at(_tie, _tp.ActiveSwitchboard), _end_at(_tie, _tq.ActiveSwitchboard), If(_choice Is Nothing, Nothing, _choice.Feeder))
             _settle_new_ties({_t1, _t2})
+        Catch
+            _failed = True
+            Throw
         Finally
             _end_chain_edit()
+            If _failed Then
+                TreeView._RaiseNeedsEndUndo(_undo)
+                EnableRedraw(_ida, True)
+                _schematics_control._main.Cursor = Cursors.Default
+            End If
         End Try
         ' The selection is made after the chain edit has ended, and only when the node is in a
         ' tree view.
