@@ -698,11 +698,11 @@ Public Class TreeView
         Me._undo_history._update_actions_id_for_undo(actions_id)
     End Sub
     Public Function Redo() As Boolean Implements IUndoRedo.Redo
-        Me._undo_history.Redo()
+        Return Me._undo_history.Redo()
     End Function
 
     Public Function Undo() As Boolean Implements IUndoRedo.Undo
-        Me._undo_history.Undo()
+        Return Me._undo_history.Undo()
     End Function
 End Class
 End Namespace

@@ -478,11 +478,11 @@ Namespace Elements
     End Sub
 
     Public Function Redo() As Boolean Implements IUndoRedo.Redo
-        _undo_history.Redo()
+        Return _undo_history.Redo()
     End Function
 
     Public Function Undo() As Boolean Implements IUndoRedo.Undo
-        _undo_history.Undo()
+        Return _undo_history.Undo()
     End Function
     Protected Function _create_undo_action_from_copy(_copy As BasicElement(Of TypeGraphic))
         Dim bea As New BasicElementReplaceUndoAction(Me, _copy)
