@@ -54,6 +54,7 @@ Namespace VDFTypes
                     ' Rescaling is deferred: it runs in the next FillShapeEntities call through
                     ' _prescaler.
                     Me._scaled = False
+                    Me._figure_scaled = False
                     Me._put_scale()
                 End If
             End Set
@@ -69,7 +70,7 @@ Namespace VDFTypes
             Me._put_scale()
         End Sub
         Protected Sub _scale()
-            If Not Me.BoundingBox.IsEmpty Then
+            If Not Me._insert.Block.BoundingBox.IsEmpty Then
                 Dim _height As Double = Me._insert.Block.BoundingBox().Height()
                 Dim _breadth As Double = Me._insert.Block.BoundingBox().Width()
                 ' The same factor goes to X and Y so the block keeps its aspect while its height
@@ -434,6 +435,7 @@ Namespace VDFTypes
                     Me._standard_height = value
                     Me.Update()
                     Me._scaled = False
+                    Me._figure_scaled = False
                     Me._put_scale()
                 End If
             End Set
@@ -449,7 +451,7 @@ Namespace VDFTypes
         ''' </summary>
         Protected Sub _scale()
             Me.SetLabel()
-            If Not Me.BoundingBox.IsEmpty Then
+            If Not Me._insert.Block.BoundingBox.IsEmpty Then
                 Dim _height As Double = Me._insert.Block.BoundingBox().Height()
                 Dim _breadth As Double = Me._insert.Block.BoundingBox().Width()
                 Dim _hfactor As Double = Me._standard_height / _height
