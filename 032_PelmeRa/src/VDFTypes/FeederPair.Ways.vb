@@ -449,7 +449,8 @@ Namespace VDFTypes
                         _breadths(_i - 1) = Math.Abs(pre_origin.x - origin.x)
                         pre_origin = origin
                     Next
-                    _breadths(_number_ways_b - 1) = Math.Abs(pre_origin.x - _ways_b.shapes(_number_ways_b - 1).Origin.x)
+                    ' The last way has no neighbour after it, so its entry is the way width.
+                    _breadths(_number_ways_b - 1) = _way_width
                     Return _breadths
             End Select
         End Function
