@@ -93,10 +93,10 @@ Namespace VDFTypes
         End Property
 
         Public Overrides Sub MakeStraightAlingment(top As gPoint, Optional AlighOnly As Boolean = False)
-            Dim pl As PolyLine = CType(CType(ref.Tag, CircuitOM)(0UI).Internal, PolyLine)
-            ' Without align-only, a polyline of one vertex or fewer leaves the symbol untouched;
-            ' align-only always proceeds.
-            If Not pl._underlying_figure_from_source.VertexList.Count > 1 AndAlso Not AlighOnly Then Exit Sub
+            Dim pl As PolyLine = TryCast(CType(ref.Tag, CircuitOM)(0UI)?.Internal, PolyLine)
+            ' Without align-only, a missing polyline or one of one vertex or fewer leaves the
+            ' symbol untouched; align-only always proceeds.
+            If (pl Is Nothing OrElse Not pl._underlying_figure_from_source.VertexList.Count > 1) AndAlso Not AlighOnly Then Exit Sub
             Me._check_undo()
             Dim pf As gPoint = New gPoint(CType(ref.Tag, CircuitOM)(False))
             Dim pf2 As gPoint = New gPoint
