@@ -1044,7 +1044,7 @@ Public Class LeveledFeeder
         Dim foo As Integer
         If ref?.Group IsNot Nothing Then
             Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_rcd(foo, lindex, side) Else MyBase._remove_rcd(index, lindex, side, _label_properties)
+            If _level IsNot Nothing Then _level._remove_rcd(foo, lindex, side, _label_properties) Else MyBase._remove_rcd(index, lindex, side, _label_properties)
         End If
     End Sub
     ''' <summary>
@@ -1054,7 +1054,7 @@ Public Class LeveledFeeder
         Dim foo As Integer
         If ref?.Group IsNot Nothing Then
             Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_gemcreader(foo, lindex, side) Else MyBase._remove_gemcreader(index, lindex, side, _label_properties)
+            If _level IsNot Nothing Then _level._remove_gemcreader(foo, lindex, side, _label_properties) Else MyBase._remove_gemcreader(index, lindex, side, _label_properties)
         End If
     End Sub
     ''' <summary>
