@@ -86,8 +86,8 @@ Namespace VDFTypes
             _hook_external_devices_b()
         End Sub
         Public Sub _deserialized_callback_conductor_extensions_b_0(o As LinearArrangement)
-            _conductor_extensions_b = New DeprecatedIncomerArrangement(_conductor_extensions_b, True)
             RemoveHandler _conductor_extensions_b.Deserialized, AddressOf _deserialized_callback_conductor_extensions_b_0
+            _conductor_extensions_b = New DeprecatedIncomerArrangement(_conductor_extensions_b, True)
         End Sub
         Public Sub _deserialized_callback_devices_b_0(o As LinearArrangement)
             RemoveHandler _devices_b.Deserialized, AddressOf _deserialized_callback_devices_b_0
