@@ -29,21 +29,21 @@ Partial Public Class FeederPair
 
     ''' <summary>
     ''' One-shot callback: hooks the side-two external devices, then removes this handler from
-    ''' _external_devices.Deserialized.
+    ''' _external_devices_b.Deserialized.
     ''' </summary>
     Public Sub _deserialized_callback_external_devices_b(o As LinearArrangement)
         _hook_external_devices_b()
-        RemoveHandler _external_devices.Deserialized, AddressOf _deserialized_callback_external_devices_b
+        RemoveHandler _external_devices_b.Deserialized, AddressOf _deserialized_callback_external_devices_b
     End Sub
 
     Public Sub _deserialized_callback_devices_b(o As LinearArrangement)
         _hook_devices_b()
-        RemoveHandler _devices.Deserialized, AddressOf _deserialized_callback_devices_b
+        RemoveHandler _devices_b.Deserialized, AddressOf _deserialized_callback_devices_b
     End Sub
 
     Public Sub _deserialized_callback_ways_b()
         _hook_shapes_b()
-        RemoveHandler _ways.Deserialized, AddressOf _deserialized_callback_ways_b
+        RemoveHandler _ways_b.Deserialized, AddressOf _deserialized_callback_ways_b
     End Sub
 #End Region
 
