@@ -92,4 +92,26 @@ Public Class SchematicJobTests
                 Assert.True(lit > 300 AndAlso lit < pixels.Count / 10, "drawn pixels: " & lit & " on " & Color.FromArgb(background).ToString())
             End Sub)
     End Sub
+
+    ''' <summary>
+    ''' A board disconnected from its supply: the project window first takes the supply's devices
+    ''' off (keeping bridges, spacers and special devices), so two fuses on the supply both go.
+    ''' </summary>
+    <Fact>
+    Sub DisconnectedBoardsSupplyKeepsNoDevices()
+        Ui.Run(
+            Sub()
+                Dim host As New TestMain
+                Dim root = host.Open()
+                Dim board As db = Nothing
+                Dim s = BuildNetwork(root, board)
+                Dim source = CType(CType(s.ExtendedTag, Primitives.CircuitOM).Internal, VDFTypes.PowerSource)
+                source.install_external_device(New VDFTypes.CPD("Fuse", "F1"), 0)
+                source.install_external_device(New VDFTypes.CPD("Fuse", "F2"), 0)
+                Assert.Equal(2, source._external_devices(0).OfType(Of VDFTypes.CPD)().Count())
+
+                source._remove_devices_for_orphan()
+                Assert.Empty(source._external_devices(0).OfType(Of VDFTypes.CPD)())
+            End Sub)
+    End Sub
 End Class
