@@ -127,4 +127,68 @@ Public Class FrontViewTests
                 End Try
             End Sub)
     End Sub
+
+    ''' <summary>
+    ''' A board with an incomer, whose template puts the incomer down, builds its panels downward: five
+    ''' three-phase circuits fill two circuit panels, and the second sits below the first, clear of it.
+    ''' </summary>
+    <Fact>
+    Sub BoardFrontViewStacksPanelsDownwardClearOfEachOther()
+        Ui.Run(
+            Sub()
+                Dim host As New TestMain
+                Dim root = host.Open()
+                Dim sb As db = Nothing
+                SchematicJobTests.BuildNetwork(root, sb, type:=3)
+                Dim id = root.DisableRedraw()
+                Dim board As New db With {.Text = "DB1", .isSwitchboard = False, .type = 3, .useCPD = False,
+                                          .useIncomerSC = True, .useIncomerEarth = False, .use_isolating_switch = False, ._ways_value = 5}
+                sb.Nodes.Add(board)
+                For i = 1 To 5
+                    board.Nodes.Add(New element With {.Text = "C" & i, .type = 3, .useCPD = True, .kind = MotorKind})
+                Next
+                root.EnableRedraw(id, True)
+                Application.DoEvents()
+                Dim group = CType(board.ExtendedTag, Primitives.GroupOM)
+
+                Dim before = Environment.CurrentDirectory
+                Environment.CurrentDirectory = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-front-" & Guid.NewGuid().ToString("N"))).FullName
+                Try
+                    IO.Directory.CreateDirectory(IO.Path.Combine("Data", "StoredDetails"))
+                    IO.File.WriteAllText(IO.Path.Combine("Data", "StoredDetails", "BoardViews.eld"), "<?xml version=""1.0"" encoding=""utf-8"" ?><StoredDetails></StoredDetails>")
+                    Using c As New MiviTro.Professional.Components.vdDocumentComponent()
+                        For Each n In {"_standard_panel", "_standard_occupant"}
+                            Dim b As New MiviTro.Professional.vdPrimaries.vdBlock(c.Document, n)
+                            b.Entities.AddItem(New MiviTro.Professional.vdFigures.vdRect(c.Document, New MiviTro.Geometry.gPoint(0, 0, 0), 1, 4, 0))
+                            c.Document.Blocks.AddItem(b)
+                            b.Update()
+                        Next
+                        c.Document.SaveAs(IO.Path.GetFullPath("slots.vdml"))
+                    End Using
+
+                    host.TreeView1.SelectedNode = board
+                    Dim form As New PanelForm
+                    host._panel_control = form.Controls.OfType(Of PanelControl)().Single()
+                    form.Show()
+                    host._panel_control.Initialize(host)
+                    CType(Find(Of ToolStripContainer)(host._panel_control, "ToolStripContainer1").TopToolStripPanel.Controls(0), ToolStrip).Items("ToolStripButtonInsertPanel").PerformClick()
+                    Application.DoEvents()
+                    Dim template = Application.OpenForms.OfType(Of PanelTemplate)().Single()
+                    Find(Of RadioButton)(template, "RadioButton6").Checked = True
+                    Find(Of RadioButton)(template, "RadioButton2").Checked = True
+                    Find(Of TextBox)(template, "TextBox1").Text = "Incomer down"
+                    Find(Of Button)(template, "Button5").PerformClick()
+                    Find(Of ListBox)(template, "ListBox1").SelectedIndex = 0
+                    Find(Of Button)(template, "OK_Button").PerformClick()
+                    Application.DoEvents()
+
+                    Dim boxes = group._panels.OfType(Of StandardPanel)().Where(Function(p) Not TypeOf p Is SmallerPanel).Select(Function(p) New MiviTro.Geometry.Box(p.BoundingBox)).ToList()
+                    form.Close()
+                    Assert.Equal(2, boxes.Count)
+                    Assert.True(boxes(1).Max.y < boxes(0).Min.y, boxes(1).Max.y & " >= " & boxes(0).Min.y)
+                Finally
+                    Environment.CurrentDirectory = before
+                End Try
+            End Sub)
+    End Sub
 End Class
