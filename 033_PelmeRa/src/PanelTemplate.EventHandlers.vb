@@ -100,6 +100,8 @@ Partial Public Class PanelTemplate
             MsgBox("Error: " & ex.Message)
             Exit Sub
         End Try
+        ' The form-level document takes the saved one, so selecting the new record loads it.
+        XMLDoc = doc
 
         Panel1.Visible = True
         Button1.Enabled = True
