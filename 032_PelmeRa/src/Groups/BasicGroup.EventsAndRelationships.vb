@@ -362,12 +362,12 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
 #Region "undo redo"
     <CodeAnalysis.SuppressMessage("Design", "CA1065:Do not raise exceptions in unexpected locations", Scope:="member", Target:="M:Groups.BasicGroup`1.Redo~System.Boolean")>
     Public Overridable Function Redo() As Boolean Implements ElectricalOMCommon.Undo.IUndoRedo.Redo
-        _undo_history.Redo()
+        Return _undo_history.Redo()
     End Function
 
     <CodeAnalysis.SuppressMessage("Design", "CA1065:Do not raise exceptions in unexpected locations", Scope:="member", Target:="M:Groups.BasicGroup`1.Undo~System.Boolean")>
     Public Overridable Function Undo() As Boolean Implements ElectricalOMCommon.Undo.IUndoRedo.Undo
-        _undo_history.Undo()
+        Return _undo_history.Undo()
     End Function
 
     Public Function _has_replacement_redo() As Boolean Implements Primitives.BaseOM._has_replacement_redo
