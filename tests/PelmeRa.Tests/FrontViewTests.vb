@@ -191,4 +191,52 @@ Public Class FrontViewTests
                 End Try
             End Sub)
     End Sub
+
+    ''' <summary>
+    ''' The template form, opened on a store holding one template, gets a second one added and then
+    ''' the first one's options changed and saved: the store keeps both templates.
+    ''' </summary>
+    <Fact>
+    Sub TemplateFormKeepsAnAddedTemplateWhenAnotherIsChanged()
+        Ui.Run(
+            Sub()
+                Dim before = Environment.CurrentDirectory
+                Environment.CurrentDirectory = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "eom-front-" & Guid.NewGuid().ToString("N"))).FullName
+                Try
+                    Dim store = IO.Path.Combine("Data", "StoredDetails", "BoardViews.eld")
+                    IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(store))
+                    IO.File.WriteAllText(store, "<?xml version=""1.0"" encoding=""utf-8"" ?><StoredDetails></StoredDetails>")
+                    ' The form's confirmation is answered by closing it.
+                    Dim watch As New Timer With {.Interval = 300}
+                    AddHandler watch.Tick, Sub()
+                                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal).ToList()
+                                                   f.Close()
+                                               Next
+                                           End Sub
+                    watch.Start()
+                    Dim add = Sub(form As PanelTemplate, name As String)
+                                  Find(Of TextBox)(form, "TextBox1").Text = name
+                                  Find(Of Button)(form, "Button5").PerformClick()
+                              End Sub
+
+                    Dim first As New PanelTemplate("0")
+                    first.Show()
+                    add(first, "Main")
+                    first.Close()
+                    Dim second As New PanelTemplate("0")
+                    second.Show()
+                    add(second, "Other")
+                    Find(Of ListBox)(second, "ListBox1").SelectedIndex = 0
+                    Find(Of RadioButton)(second, "RadioButton5").Checked = True
+                    Find(Of Button)(second, "Button1").PerformClick()
+                    second.Close()
+                    watch.Dispose()
+
+                    Dim stored = XDocument.Load(store).Root.Elements("BOARDVIEW").Select(Function(n) n.Attribute("name").Value + "/" + n.Attribute("Phase_AfterPhaseEnd").Value).ToArray()
+                    Assert.Equal({"Main/True", "Other/False"}, stored)
+                Finally
+                    Environment.CurrentDirectory = before
+                End Try
+            End Sub)
+    End Sub
 End Class
