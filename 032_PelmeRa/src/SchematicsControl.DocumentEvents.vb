@@ -157,11 +157,11 @@ Partial Public Class SchematicsControl
                         End If
                         If ColoringMethod = EnumColoringMethod.EquipmentTag AndAlso treeobj.TreeNode Is Nothing = False AndAlso treeobj.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
                             Dim supplyNode As ElectricalOMCommon.supply = treeobj.TreeNode
-                            If supplyNode._EqTag Is Nothing = False AndAlso supplyNode._EqTag.Length > 0 Then
+                            If supplyNode._EqTag Is Nothing = False AndAlso supplyNode._EqTag.Length > 0 AndAlso supplyNode._EqTagColor <> 0 Then
                                 ' Color.FromArgb(Integer) takes alpha from the top byte, so a
                                 ' stored value such as &HFFFF0000 is opaque red while
-                                ' &H00FF0000 is invisible. Unlike the element branch below, a
-                                ' colour of 0 is not excluded here.
+                                ' &H00FF0000 is invisible. As in the element branch below, a
+                                ' colour of 0 is left out here.
                                 drawColor = Color.FromArgb(supplyNode._EqTagColor)
                             End If
                         ElseIf ColoringMethod = EnumColoringMethod.Status Then
@@ -257,7 +257,7 @@ Partial Public Class SchematicsControl
                     Dim fig1 As VDFTypes.CustomFigure = CType(sender, VDFTypes.CustomFigure)
                     CheckDrawBox(CType(sender, VDFTypes.CustomFigure), render, cancel, True)
                 ElseIf ColoringMethod = EnumColoringMethod.EquipmentTag AndAlso coloringValiade = False AndAlso Not treeobj Is Nothing AndAlso TypeOf treeobj.TreeNode Is ElectricalOMCommon.supply AndAlso _
-                    Not CType(treeobj.TreeNode, ElectricalOMCommon.supply)._EqTag Is Nothing AndAlso CType(treeobj.TreeNode, ElectricalOMCommon.supply)._EqTag.Length > 0 Then
+                    Not CType(treeobj.TreeNode, ElectricalOMCommon.supply)._EqTag Is Nothing AndAlso CType(treeobj.TreeNode, ElectricalOMCommon.supply)._EqTag.Length > 0 AndAlso CType(treeobj.TreeNode, ElectricalOMCommon.supply)._EqTagColor <> 0 Then
                     Dim drawColor As System.Drawing.Color = Color.FromArgb(CType(treeobj.TreeNode, ElectricalOMCommon.supply)._EqTagColor)
                     Dim penset As New vdGdiPenStyle(drawColor, 255)
                     Dim fig As vdPrimaries.vdFigure = CType(sender, vdPrimaries.vdFigure)
