@@ -46,4 +46,38 @@ Public Class ColouringTests
                 Assert.True(tagged > 20, "red pixels: " & tagged)
             End Sub)
     End Sub
+
+    ''' <summary>Colouring by equipment tag draws a tagged supply whose tag has no colour chosen as it draws it uncoloured.</summary>
+    <Fact>
+    Sub ColouringByEquipmentTagLeavesASupplyWithoutTagColourDrawn()
+        Ui.Run(
+            Sub()
+                Dim host As New TestMain
+                Dim root = host.Open()
+                Dim board As db = Nothing
+                Dim s = SchematicJobTests.BuildNetwork(root, board)
+                s._EqTag = "S1"
+                Dim place = CType(CType(s.ExtendedTag, Primitives.CircuitOM).Internal, MiviTro.Professional.vdPrimaries.vdFigure).BoundingBox
+                Dim plain = LitPixels(root, place)
+                host._schematics_control.ColoringMethod = SchematicsControl.EnumColoringMethod.EquipmentTag
+                Assert.Equal(plain, LitPixels(root, place))
+            End Sub)
+    End Sub
+
+    ''' <summary>Pixels of the given place on the page, as the engine's own render draws it, that differ from its corner.</summary>
+    Private Shared Function LitPixels(root As RootContainer, place As Box) As Integer
+        Dim n = 0
+        Using bmp As New Bitmap(200, 200)
+            Using gr = Graphics.FromImage(bmp)
+                root._doc.Model.RenderToGraphics(gr, place, bmp.Width, bmp.Height)
+            End Using
+            Dim background = bmp.GetPixel(0, 0)
+            For x = 0 To bmp.Width - 1
+                For y = 0 To bmp.Height - 1
+                    If bmp.GetPixel(x, y) <> background Then n += 1
+                Next
+            Next
+        End Using
+        Return n
+    End Function
 End Class
