@@ -575,26 +575,26 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return false;
 			}
-			int num = 0;
-			bool flag;
+			int unitedCount = 0;
+			bool anyUnited;
 			do
 			{
-				vdCurves vdCurves2 = new vdCurves();
-				flag = false;
+				vdCurves remainingCurves = new vdCurves();
+				anyUnited = false;
 				for (int i = 0; i < curves.Count; i++)
 				{
 					if (!UnionEx((vdFigure)curves[i], useSamplePoints))
 					{
-						vdCurves2.AddItem(curves[i]);
+						remainingCurves.AddItem(curves[i]);
 						continue;
 					}
-					flag = true;
-					num++;
+					anyUnited = true;
+					unitedCount++;
 				}
-				curves = vdCurves2;
+				curves = remainingCurves;
 			}
-			while (flag);
-			return num > 0;
+			while (anyUnited);
+			return unitedCount > 0;
 		}
 
 		public bool UnionEx(vdSelection set, bool useSamplePoints)
@@ -603,15 +603,15 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return false;
 			}
-			vdCurves vdCurves2 = new vdCurves();
+			vdCurves selectedCurves = new vdCurves();
 			foreach (object item in (IEnumerable)set)
 			{
 				if (item is vdCurve)
 				{
-					vdCurves2.AddItem((vdCurve)item);
+					selectedCurves.AddItem((vdCurve)item);
 				}
 			}
-			return UnionEx(vdCurves2, useSamplePoints);
+			return UnionEx(selectedCurves, useSamplePoints);
 		}
 
 		/// <summary>
@@ -626,116 +626,116 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return false;
 			}
-			vdPolyline vdPolyline2 = null;
-			gPoints gPoints2;
-			vdPolyline vdPolyline3;
+			vdPolyline bestUnion = null;
+			gPoints splinePoints;
+			vdPolyline otherPoly;
 			if (withFigure is vdPolyline)
 			{
-				vdPolyline3 = (vdPolyline)withFigure.Clone(Document);
+				otherPoly = (vdPolyline)withFigure.Clone(Document);
 			}
 			else if (withFigure is vdRect)
 			{
-				vdPolyline3 = ((vdRect)(object)withFigure).AsPolyline();
+				otherPoly = ((vdRect)(object)withFigure).AsPolyline();
 			}
 			else if (withFigure is vdCircle)
 			{
-				vdPolyline3 = ((vdCircle)(object)withFigure).AsPolyline();
+				otherPoly = ((vdCircle)(object)withFigure).AsPolyline();
 			}
 			else if (withFigure is vdCurve)
 			{
-				vdCurve vdCurve2 = withFigure as vdCurve;
-				gPoints samplePoints = vdCurve2.GetSamplePoints(0, 0.0);
-				vdCurve2.ECSMatrix.Transform(samplePoints);
+				vdCurve otherCurve = withFigure as vdCurve;
+				gPoints samplePoints = otherCurve.GetSamplePoints(0, 0.0);
+				otherCurve.ECSMatrix.Transform(samplePoints);
 				if (!samplePoints.IsClosed())
 				{
 					return false;
 				}
-				vdPolyline3 = new vdPolyline();
-				vdPolyline3.SetUnRegisterDocument(Document);
-				vdPolyline3.setDocumentDefaults();
-				vdPolyline3.VertexList = new Vertexes(samplePoints);
+				otherPoly = new vdPolyline();
+				otherPoly.SetUnRegisterDocument(Document);
+				otherPoly.setDocumentDefaults();
+				otherPoly.VertexList = new Vertexes(samplePoints);
 			}
 			else
 			{
-				vdPolyline3 = null;
+				otherPoly = null;
 			}
-			if (vdPolyline3 == null)
+			if (otherPoly == null)
 			{
 				return false;
 			}
 			// The region operations below work on planar bulge geometry, so any non-planar operand
 			// ends the union.
-			if (!Is2D() || !vdPolyline3.Is2D())
+			if (!Is2D() || !otherPoly.Is2D())
 			{
 				return false;
 			}
-			vdPolyline vdPolyline4 = (vdPolyline)Clone(Document);
+			vdPolyline thisCopy = (vdPolyline)Clone(Document);
 			// Spline polylines are replaced by their sampled outline in world coordinates, with a
 			// default extrusion so the straight vertices are used as they are.
-			if (vdPolyline4.SPlineFlag != 0)
+			if (thisCopy.SPlineFlag != 0)
 			{
-				gPoints2 = vdPolyline4.GetSamplePoints(0, 0.0);
-				vdPolyline4.ECSMatrix.Transform(gPoints2);
-				vdPolyline4.VertexList = new Vertexes(gPoints2);
-				vdPolyline4.VertexList.RemoveInLinePoints();
-				vdPolyline4.ExtrusionVector = new Vector();
+				splinePoints = thisCopy.GetSamplePoints(0, 0.0);
+				thisCopy.ECSMatrix.Transform(splinePoints);
+				thisCopy.VertexList = new Vertexes(splinePoints);
+				thisCopy.VertexList.RemoveInLinePoints();
+				thisCopy.ExtrusionVector = new Vector();
 			}
-			if (vdPolyline3.SPlineFlag != 0)
+			if (otherPoly.SPlineFlag != 0)
 			{
-				gPoints2 = vdPolyline3.GetSamplePoints(0, 0.0);
-				vdPolyline3.ECSMatrix.Transform(gPoints2);
-				vdPolyline3.VertexList = new Vertexes(gPoints2);
-				vdPolyline3.VertexList.RemoveInLinePoints();
-				vdPolyline3.ExtrusionVector = new Vector();
+				splinePoints = otherPoly.GetSamplePoints(0, 0.0);
+				otherPoly.ECSMatrix.Transform(splinePoints);
+				otherPoly.VertexList = new Vertexes(splinePoints);
+				otherPoly.VertexList.RemoveInLinePoints();
+				otherPoly.ExtrusionVector = new Vector();
 			}
 			// Both operands are forced closed so area and intersection work treats them as regions
 			// even when the last vertex does not repeat the first.
-			vdPolyline4.Flag = VdConstPlineFlag.PlFlagCLOSE;
-			vdPolyline3.Flag = VdConstPlineFlag.PlFlagCLOSE;
-			double num = Math.Max(1E-06, Globals.DefaultPointEquality);
-			vdPolyline4.VertexList.RemoveEqualPoints(num);
-			if (vdPolyline4.VertexList.IsClosed(num))
+			thisCopy.Flag = VdConstPlineFlag.PlFlagCLOSE;
+			otherPoly.Flag = VdConstPlineFlag.PlFlagCLOSE;
+			double pointEquality = Math.Max(1E-06, Globals.DefaultPointEquality);
+			thisCopy.VertexList.RemoveEqualPoints(pointEquality);
+			if (thisCopy.VertexList.IsClosed(pointEquality))
 			{
 				// After removing duplicates, a repeated closing vertex would otherwise carry a
 				// bulge for a zero-length segment back to the start.
-				vdPolyline4.VertexList.Last().Bulge = 0.0;
+				thisCopy.VertexList.Last().Bulge = 0.0;
 			}
-			vdPolyline3.VertexList.RemoveEqualPoints(num);
-			if (vdPolyline3.VertexList.IsClosed(num))
+			otherPoly.VertexList.RemoveEqualPoints(pointEquality);
+			if (otherPoly.VertexList.IsClosed(pointEquality))
 			{
-				vdPolyline3.VertexList.Last().Bulge = 0.0;
+				otherPoly.VertexList.Last().Bulge = 0.0;
 			}
-			vdPolyline4.Update();
-			vdPolyline3.Update();
+			thisCopy.Update();
+			otherPoly.Update();
 			// An empty current shape means the other shape becomes the result outright.
-			if (vdPolyline4.VertexList.Count == 0)
+			if (thisCopy.VertexList.Count == 0)
 			{
-				MatchProperties(vdPolyline3, Document);
+				MatchProperties(otherPoly, Document);
 				return true;
 			}
-			if (vdPolyline3.VertexList.Count == 0)
+			if (otherPoly.VertexList.Count == 0)
 			{
 				return false;
 			}
-			double num2 = vdPolyline4.Area(CheckSelfIntersect: false);
-			double num3 = vdPolyline3.Area(CheckSelfIntersect: false);
+			double thisArea = thisCopy.Area(CheckSelfIntersect: false);
+			double otherArea = otherPoly.Area(CheckSelfIntersect: false);
 			// Both operands are brought to the same orientation (positive area) so that the later
 			// splitting and rejoining of their boundaries walk in matching directions.
-			if (num2 < 0.0)
+			if (thisArea < 0.0)
 			{
-				vdPolyline4.Reverse();
+				thisCopy.Reverse();
 			}
-			if (num3 < 0.0)
+			if (otherArea < 0.0)
 			{
-				vdPolyline3.Reverse();
+				otherPoly.Reverse();
 			}
 			if (useSamplePoints)
 			{
-				if (!vdPolyline4.Union2(vdPolyline3))
+				if (!thisCopy.Union2(otherPoly))
 				{
 					return false;
 				}
-				VertexList = vdPolyline4.VertexList;
+				VertexList = thisCopy.VertexList;
 				VertexList.RemoveEqualPoints();
 				VertexList.RemoveInLinePoints();
 				Update();
@@ -746,228 +746,228 @@ namespace MiviTro.Professional.vdFigures
 			// mean the shapes did not merge into one outline.
 			if ((PlineOperations.UseAdvancedAlgorithm & PlineOperations.AdvancedAlgorithm.UseUnion) != 0)
 			{
-				Matrix matrix = vdPolyline4.ECSMatrix;
+				Matrix matrix = thisCopy.ECSMatrix;
 				Matrix invertion = matrix.GetInvertion();
-				vdPolyline4.Transformby(invertion);
-				vdPolyline3.Transformby(invertion);
+				thisCopy.Transformby(invertion);
+				otherPoly.Transformby(invertion);
 				vdArray<Vertexes> lines = null;
-				vdArray<Vertexes> vdArray = PlineOperations.Combine(vdPolyline4.VertexList, vdPolyline3.VertexList, ClippingOperation.Union, Globals.DefaultPointEquality, out lines);
-				if (vdArray == null || vdArray.Count != 1)
+				vdArray<Vertexes> combinedContours = PlineOperations.Combine(thisCopy.VertexList, otherPoly.VertexList, ClippingOperation.Union, Globals.DefaultPointEquality, out lines);
+				if (combinedContours == null || combinedContours.Count != 1)
 				{
 					return false;
 				}
-				matrix.Transform(vdArray[0]);
-				VertexList = vdArray[0];
+				matrix.Transform(combinedContours[0]);
+				VertexList = combinedContours[0];
 				Update();
 				return VertexList.Count != 0;
 			}
-			gPoints gPoints3 = new gPoints();
-			if (!vdPolyline4.IntersectWith(vdPolyline3, VdConstInters.VdIntOnBothOperands, gPoints3))
+			gPoints intersections = new gPoints();
+			if (!thisCopy.IntersectWith(otherPoly, VdConstInters.VdIntOnBothOperands, intersections))
 			{
 				return false;
 			}
-			gPoints3.RemoveEqualPoints();
-			if (gPoints3.Count < 1)
+			intersections.RemoveEqualPoints();
+			if (intersections.Count < 1)
 			{
 				return false;
 			}
-			gPoints3.shortAscendingX();
-			gPoints3.RemoveEqualPoints();
+			intersections.shortAscendingX();
+			intersections.RemoveEqualPoints();
 			// When three or more intersection points are collinear, they collapse to the two
 			// outermost points, so the boundaries are split at only two places.
-			if (gPoints3.Count > 2)
+			if (intersections.Count > 2)
 			{
-				bool flag = true;
-				for (int i = 1; i < gPoints3.Count - 1; i++)
+				bool allCollinear = true;
+				for (int i = 1; i < intersections.Count - 1; i++)
 				{
-					if (!Globals.AreEqualLength(Globals.distPointFromLine(gPoints3[i], gPoints3[0], gPoints3[gPoints3.Count - 1]), 0.0))
+					if (!Globals.AreEqualLength(Globals.distPointFromLine(intersections[i], intersections[0], intersections[intersections.Count - 1]), 0.0))
 					{
-						flag = false;
+						allCollinear = false;
 						break;
 					}
 				}
-				if (flag)
+				if (allCollinear)
 				{
-					gPoint gPoint3 = gPoints3[0];
-					gPoint gPoint4 = gPoints3[1];
-					double angle = gPoint3.GetAngle(gPoint4);
-					double num4 = gPoint3.Distance2D(gPoint4);
+					gPoint lineStart = intersections[0];
+					gPoint lineEnd = intersections[1];
+					double angle = lineStart.GetAngle(lineEnd);
+					double lineLength = lineStart.Distance2D(lineEnd);
 					// Walks along the line from the first point and keeps the farthest point in
 					// the same direction; a point in another direction becomes the new anchor.
-					for (int j = 2; j < gPoints3.Count; j++)
+					for (int j = 2; j < intersections.Count; j++)
 					{
-						gPoint gPoint5 = gPoints3[j];
-						double angle2 = gPoint3.GetAngle(gPoint5);
-						double num5 = gPoint3.Distance2D(gPoint5);
-						if (Globals.AreEqualAngle(angle2, angle))
+						gPoint candidate = intersections[j];
+						double candidateAngle = lineStart.GetAngle(candidate);
+						double candidateDist = lineStart.Distance2D(candidate);
+						if (Globals.AreEqualAngle(candidateAngle, angle))
 						{
-							if (num5 > num4)
+							if (candidateDist > lineLength)
 							{
-								gPoint4 = gPoint5;
-								num4 = num5;
+								lineEnd = candidate;
+								lineLength = candidateDist;
 							}
 						}
 						else
 						{
-							gPoint3 = gPoint5;
-							num4 = gPoint3.Distance2D(gPoint4);
+							lineStart = candidate;
+							lineLength = lineStart.Distance2D(lineEnd);
 						}
 					}
-					gPoints3.RemoveAll();
-					gPoints3.Add(gPoint3);
-					gPoints3.Add(gPoint4);
+					intersections.RemoveAll();
+					intersections.Add(lineStart);
+					intersections.Add(lineEnd);
 				}
 			}
 			// Starting this polyline at the first intersection makes distance along it increase
 			// from there, which the following sort relies on.
-			vdPolyline4.InsertPointAtParam(vdPolyline4.getParamAtPoint(gPoints3[0]));
-			vdPolyline4.SetStartVertex(gPoints3[0]);
-			vdPolyline4.Update();
-			double num6 = 0.0;
-			double num7 = 0.0;
+			thisCopy.InsertPointAtParam(thisCopy.getParamAtPoint(intersections[0]));
+			thisCopy.SetStartVertex(intersections[0]);
+			thisCopy.Update();
+			double kDist = 0.0;
+			double lDist = 0.0;
 			// Orders the intersection points by distance along this polyline, so they are visited
 			// in traversal order.
-			for (int k = 0; k < gPoints3.Count; k++)
+			for (int k = 0; k < intersections.Count; k++)
 			{
-				num6 = vdPolyline4.getDistAtPoint(gPoints3[k]);
-				for (int l = k + 1; l < gPoints3.Count; l++)
+				kDist = thisCopy.getDistAtPoint(intersections[k]);
+				for (int l = k + 1; l < intersections.Count; l++)
 				{
-					num7 = vdPolyline4.getDistAtPoint(gPoints3[l]);
-					if (num6 > num7)
+					lDist = thisCopy.getDistAtPoint(intersections[l]);
+					if (kDist > lDist)
 					{
-						gPoint gPoint6 = gPoints3[k];
-						gPoints3[k] = gPoints3[l];
-						gPoints3[l] = gPoint6;
-						num6 = num7;
+						gPoint swapPoint = intersections[k];
+						intersections[k] = intersections[l];
+						intersections[l] = swapPoint;
+						kDist = lDist;
 					}
 				}
 			}
-			gPoints3.RemoveEqualPoints();
-			if (gPoints3.Count < 1)
+			intersections.RemoveEqualPoints();
+			if (intersections.Count < 1)
 			{
 				return false;
 			}
-			foreach (gPoint item in gPoints3)
+			foreach (gPoint item in intersections)
 			{
-				vdPolyline4.InsertPointAtParam(vdPolyline4.getParamAtPoint(item));
-				vdPolyline3.InsertPointAtParam(vdPolyline3.getParamAtPoint(item));
+				thisCopy.InsertPointAtParam(thisCopy.getParamAtPoint(item));
+				otherPoly.InsertPointAtParam(otherPoly.getParamAtPoint(item));
 			}
-			vdPolyline4.VertexList.RemoveEqualPoints();
-			vdPolyline3.VertexList.RemoveEqualPoints();
-			vdPolyline4.SetStartVertex(gPoints3[0]);
-			vdPolyline3.SetStartVertex(gPoints3[0]);
+			thisCopy.VertexList.RemoveEqualPoints();
+			otherPoly.VertexList.RemoveEqualPoints();
+			thisCopy.SetStartVertex(intersections[0]);
+			otherPoly.SetStartVertex(intersections[0]);
 			// With a single touching point, the two outlines are simply concatenated through that
 			// point.
-			if (gPoints3.Count == 1)
+			if (intersections.Count == 1)
 			{
-				Vertexes vertexes = new Vertexes();
-				vertexes.AddRange(vdPolyline4.VertexList);
-				Vertexes vertexes2 = new Vertexes();
-				vertexes2.AddRange(vdPolyline3.VertexList);
-				vertexes.AddRange(vertexes2);
-				VertexList = vertexes;
+				Vertexes joinedVertexes = new Vertexes();
+				joinedVertexes.AddRange(thisCopy.VertexList);
+				Vertexes otherVertexes = new Vertexes();
+				otherVertexes.AddRange(otherPoly.VertexList);
+				joinedVertexes.AddRange(otherVertexes);
+				VertexList = joinedVertexes;
 				Update();
 				return VertexList.Count != 0;
 			}
-			Vertexes vertexes3 = new Vertexes();
-			Vertexes vertexes4 = new Vertexes();
-			Vertexes vertexes5 = new Vertexes();
-			Vertexes vertexes6 = new Vertexes();
-			bool flag2 = false;
+			Vertexes thisBefore = new Vertexes();
+			Vertexes thisAfter = new Vertexes();
+			Vertexes otherBefore = new Vertexes();
+			Vertexes otherAfter = new Vertexes();
+			bool pastLastIntersection = false;
 			// Splits this outline at the last intersection point into the part before it
-			// (vertexes3) and the part after it (vertexes4). The point itself is kept in both
+			// (thisBefore) and the part after it (thisAfter). The point itself is kept in both
 			// halves.
-			foreach (Vertex item2 in (IEnumerable)vdPolyline4.VertexList)
+			foreach (Vertex item2 in (IEnumerable)thisCopy.VertexList)
 			{
-				if (!flag2)
+				if (!pastLastIntersection)
 				{
-					vertexes3.Add(item2.Clone() as Vertex);
+					thisBefore.Add(item2.Clone() as Vertex);
 				}
 				else
 				{
-					vertexes4.Add(item2.Clone() as Vertex);
+					thisAfter.Add(item2.Clone() as Vertex);
 				}
-				if (!flag2)
+				if (!pastLastIntersection)
 				{
-					flag2 = gPoints3.Last().AreEqual(item2, Globals.DefaultPointEquality);
-					if (flag2)
+					pastLastIntersection = intersections.Last().AreEqual(item2, Globals.DefaultPointEquality);
+					if (pastLastIntersection)
 					{
-						vertexes4.Add(item2.Clone() as Vertex);
+						thisAfter.Add(item2.Clone() as Vertex);
 					}
 				}
 			}
 			// Closing the second half back to the first vertex makes it end at the first
 			// intersection point.
-			vertexes4.Add(vdPolyline4.VertexList[0].Clone() as Vertex);
-			vertexes3.RemoveEqualPoints();
-			vertexes4.RemoveEqualPoints();
-			flag2 = false;
-			foreach (Vertex item3 in (IEnumerable)vdPolyline3.VertexList)
+			thisAfter.Add(thisCopy.VertexList[0].Clone() as Vertex);
+			thisBefore.RemoveEqualPoints();
+			thisAfter.RemoveEqualPoints();
+			pastLastIntersection = false;
+			foreach (Vertex item3 in (IEnumerable)otherPoly.VertexList)
 			{
-				if (!flag2)
+				if (!pastLastIntersection)
 				{
-					vertexes5.Add(item3.Clone() as Vertex);
+					otherBefore.Add(item3.Clone() as Vertex);
 				}
 				else
 				{
-					vertexes6.Add(item3.Clone() as Vertex);
+					otherAfter.Add(item3.Clone() as Vertex);
 				}
-				if (!flag2)
+				if (!pastLastIntersection)
 				{
-					flag2 = gPoints3.Last().AreEqual(item3, Globals.DefaultPointEquality);
-					if (flag2)
+					pastLastIntersection = intersections.Last().AreEqual(item3, Globals.DefaultPointEquality);
+					if (pastLastIntersection)
 					{
-						vertexes6.Add(item3.Clone() as Vertex);
+						otherAfter.Add(item3.Clone() as Vertex);
 					}
 				}
 			}
-			vertexes6.Add(vdPolyline3.VertexList[0].Clone() as Vertex);
-			vertexes5.RemoveEqualPoints();
-			vertexes6.RemoveEqualPoints();
-			vdPolyline vdPolyline5 = new vdPolyline
+			otherAfter.Add(otherPoly.VertexList[0].Clone() as Vertex);
+			otherBefore.RemoveEqualPoints();
+			otherAfter.RemoveEqualPoints();
+			vdPolyline beforeBefore = new vdPolyline
 			{
-				VertexList = vertexes3
+				VertexList = thisBefore
 			};
-			vdPolyline vdPolyline6 = (vdPolyline)vdPolyline5.Clone(Document);
-			vdPolyline vdPolyline7 = new vdPolyline();
-			vdPolyline7.VertexList = vertexes4;
-			vdPolyline vdPolyline8 = (vdPolyline)vdPolyline7.Clone(Document);
-			vdPolyline vdPolyline9 = new vdPolyline();
-			vdPolyline9.VertexList = vertexes5;
-			vdPolyline vdPolyline10 = new vdPolyline();
-			vdPolyline10.VertexList = vertexes6;
+			vdPolyline beforeAfter = (vdPolyline)beforeBefore.Clone(Document);
+			vdPolyline afterBefore = new vdPolyline();
+			afterBefore.VertexList = thisAfter;
+			vdPolyline afterAfter = (vdPolyline)afterBefore.Clone(Document);
+			vdPolyline otherBeforePoly = new vdPolyline();
+			otherBeforePoly.VertexList = otherBefore;
+			vdPolyline otherAfterPoly = new vdPolyline();
+			otherAfterPoly.VertexList = otherAfter;
 			// Each half of this outline is joined with each half of the other. The four candidates
 			// are compared and the one with the largest absolute area is taken as the union.
-			vdPolyline5.JoinEntity(vdPolyline9, Globals.DefaultPointEquality);
-			vdPolyline6.JoinEntity(vdPolyline10, Globals.DefaultPointEquality);
-			vdPolyline7.JoinEntity(vdPolyline9, Globals.DefaultPointEquality);
-			vdPolyline8.JoinEntity(vdPolyline10, Globals.DefaultPointEquality);
-			vdPolyline2 = vdPolyline5;
-			double num8 = Math.Abs(vdPolyline5.Area(CheckSelfIntersect: false));
-			double num9 = Math.Abs(vdPolyline6.Area(CheckSelfIntersect: false));
-			double num10 = Math.Abs(vdPolyline7.Area(CheckSelfIntersect: false));
-			double num11 = Math.Abs(vdPolyline8.Area(CheckSelfIntersect: false));
-			if (num9 > num8)
+			beforeBefore.JoinEntity(otherBeforePoly, Globals.DefaultPointEquality);
+			beforeAfter.JoinEntity(otherAfterPoly, Globals.DefaultPointEquality);
+			afterBefore.JoinEntity(otherBeforePoly, Globals.DefaultPointEquality);
+			afterAfter.JoinEntity(otherAfterPoly, Globals.DefaultPointEquality);
+			bestUnion = beforeBefore;
+			double largestArea = Math.Abs(beforeBefore.Area(CheckSelfIntersect: false));
+			double beforeAfterArea = Math.Abs(beforeAfter.Area(CheckSelfIntersect: false));
+			double afterBeforeArea = Math.Abs(afterBefore.Area(CheckSelfIntersect: false));
+			double afterAfterArea = Math.Abs(afterAfter.Area(CheckSelfIntersect: false));
+			if (beforeAfterArea > largestArea)
 			{
-				vdPolyline2 = vdPolyline6;
-				num8 = num9;
+				bestUnion = beforeAfter;
+				largestArea = beforeAfterArea;
 			}
-			if (num10 > num8)
+			if (afterBeforeArea > largestArea)
 			{
-				vdPolyline2 = vdPolyline7;
-				num8 = num10;
+				bestUnion = afterBefore;
+				largestArea = afterBeforeArea;
 			}
-			if (num11 > num8)
+			if (afterAfterArea > largestArea)
 			{
-				vdPolyline2 = vdPolyline8;
-				num8 = num11;
+				bestUnion = afterAfter;
+				largestArea = afterAfterArea;
 			}
-			if (vdPolyline2.VertexList.Count == 0)
+			if (bestUnion.VertexList.Count == 0)
 			{
 				return false;
 			}
-			vdPolyline2.VertexList.RemoveInLinePoints();
-			VertexList = vdPolyline2.VertexList;
+			bestUnion.VertexList.RemoveInLinePoints();
+			VertexList = bestUnion.VertexList;
 			Update();
 			return VertexList.Count != 0;
 		}
