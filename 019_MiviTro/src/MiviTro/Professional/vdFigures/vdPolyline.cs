@@ -983,79 +983,79 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return false;
 			}
-			gPoints gps2 = GetSamplePoints(0, 0.0);
-			ECSMatrix.Transform(gps2);
-			gPoints gps2_1 = curve.GetSamplePoints(0, 0.0);
-			curve.ECSMatrix.Transform(gps2_1);
-			if (!gps2.IsClosed())
+			gPoints thisPoints = GetSamplePoints(0, 0.0);
+			ECSMatrix.Transform(thisPoints);
+			gPoints curvePoints = curve.GetSamplePoints(0, 0.0);
+			curve.ECSMatrix.Transform(curvePoints);
+			if (!thisPoints.IsClosed())
 			{
 				return false;
 			}
-			if (!gps2_1.IsClosed())
+			if (!curvePoints.IsClosed())
 			{
 				return false;
 			}
-			gps2.RemoveEqualPoints();
-			gps2_1.RemoveEqualPoints();
+			thisPoints.RemoveEqualPoints();
+			curvePoints.RemoveEqualPoints();
 			vdArray<ClippingOperation> plOp = new vdArray<ClippingOperation>();
-			vdArray<gPoints> vdArray = new vdArray<gPoints>();
-			vdArray.AddItem(gps2);
-			vdArray.AddItem(gps2_1);
+			vdArray<gPoints> clipOperands = new vdArray<gPoints>();
+			clipOperands.AddItem(thisPoints);
+			clipOperands.AddItem(curvePoints);
 			plOp.AddItem(ClippingOperation.Union);
 			plOp.AddItem(ClippingOperation.Union);
-			object countoursPolygonObject = PolygonClipper.getCountoursPolygonObject(vdArray, plOp);
+			object countoursPolygonObject = PolygonClipper.getCountoursPolygonObject(clipOperands, plOp);
 			if (countoursPolygonObject == null)
 			{
 				return false;
 			}
-			vdArray<gPoints> countours = PolygonClipper.getCountours(countoursPolygonObject, vdArray);
+			vdArray<gPoints> countours = PolygonClipper.getCountours(countoursPolygonObject, clipOperands);
 			if (countours == null || countours.Count == 0)
 			{
 				return false;
 			}
 			linesegments linesegments = new linesegments();
-			gPoints gPoints4 = new gPoints();
-			foreach (gPoints item5 in countours)
+			gPoints allContourPoints = new gPoints();
+			foreach (gPoints unionContour in countours)
 			{
-				foreach (gPoint item6 in item5)
+				foreach (gPoint contourPoint in unionContour)
 				{
-					gPoints4.Add(item6);
+					allContourPoints.Add(contourPoint);
 				}
 			}
-			gPoints4.RemoveEqualPoints();
-			foreach (gPoints item5 in countours)
+			allContourPoints.RemoveEqualPoints();
+			foreach (gPoints unionContour in countours)
 			{
-				if (Globals.AreEqual(item5.Area(), 0.0, Globals.DefaultAreaEquality))
+				if (Globals.AreEqual(unionContour.Area(), 0.0, Globals.DefaultAreaEquality))
 				{
 					continue;
 				}
-				vdPolyline vdPolyline4 = new vdPolyline();
-				vdPolyline4.SetUnRegisterDocument(Document);
-				vdPolyline4.VertexList = new Vertexes(item5);
+				vdPolyline contourPoly = new vdPolyline();
+				contourPoly.SetUnRegisterDocument(Document);
+				contourPoly.VertexList = new Vertexes(unionContour);
 				// Every contour vertex that lies on this contour becomes a vertex of it, so edges
 				// shared with a neighbouring contour have identical end points and can be matched.
-				foreach (gPoint item6 in gPoints4)
+				foreach (gPoint contourPoint in allContourPoints)
 				{
-					if (vdPolyline4.PointOnCurve(item6, IsInECS: false))
+					if (contourPoly.PointOnCurve(contourPoint, IsInECS: false))
 					{
-						vdPolyline4.InsertPointAtParam(vdPolyline4.getParamAtPoint(item6));
+						contourPoly.InsertPointAtParam(contourPoly.getParamAtPoint(contourPoint));
 					}
 				}
-				vdPolyline4.Update();
-				gPoints samplePoints = vdPolyline4.GetSamplePoints(0, 0.0);
-				for (int num = 0; num < samplePoints.Count - 1; num++)
+				contourPoly.Update();
+				gPoints samplePoints = contourPoly.GetSamplePoints(0, 0.0);
+				for (int segIndex = 0; segIndex < samplePoints.Count - 1; segIndex++)
 				{
-					linesegment v = new linesegment(samplePoints[num], samplePoints[num + 1]);
+					linesegment v = new linesegment(samplePoints[segIndex], samplePoints[segIndex + 1]);
 					// An edge met twice lies between two contours, so the second occurrence
 					// removes it; only outer edges survive.
-					int num4 = linesegments.contains(v, Globals.DefaultPointEquality);
-					if (num4 == -1)
+					int foundIndex = linesegments.contains(v, Globals.DefaultPointEquality);
+					if (foundIndex == -1)
 					{
 						linesegments.AddUnique(v, Globals.DefaultPointEquality);
 					}
 					else
 					{
-						linesegments.RemoveAt(num4);
+						linesegments.RemoveAt(foundIndex);
 					}
 				}
 			}
@@ -1078,7 +1078,7 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		public bool SubtractSimple(vdCurve withFigure, double equality)
 		{
-			bool flag = false;
+			bool subtracted = false;
 			double defaultLinearEquality = Globals.DefaultLinearEquality;
 			double defaultPointEquality = Globals.DefaultPointEquality;
 			Globals.DefaultLinearEquality = equality;
@@ -1089,197 +1089,197 @@ namespace MiviTro.Professional.vdFigures
 				{
 					return false;
 				}
-				vdPolyline vdPolyline2 = withFigure as vdPolyline;
-				if (vdPolyline2 == null)
+				vdPolyline cutterPoly = withFigure as vdPolyline;
+				if (cutterPoly == null)
 				{
 					if (withFigure is vdRect)
 					{
-						vdPolyline2 = ((vdRect)(object)withFigure).AsPolyline();
+						cutterPoly = ((vdRect)(object)withFigure).AsPolyline();
 					}
 					else if (withFigure is vdCircle)
 					{
-						vdPolyline2 = ((vdCircle)(object)withFigure).AsPolyline();
+						cutterPoly = ((vdCircle)(object)withFigure).AsPolyline();
 					}
 					else if (withFigure is vdArc)
 					{
 						// An arc is accepted only if it crosses this polyline at least twice; it
 						// is then closed into a region by adding its chord.
-						gPoints gPoints3 = new gPoints();
-						if (!IntersectWith(withFigure, VdConstInters.VdIntOnBothOperands, gPoints3))
+						gPoints arcIntersections = new gPoints();
+						if (!IntersectWith(withFigure, VdConstInters.VdIntOnBothOperands, arcIntersections))
 						{
 							return false;
 						}
-						if (gPoints3.Count < 2)
+						if (arcIntersections.Count < 2)
 						{
 							return false;
 						}
-						vdPolyline2 = ((vdArc)(object)withFigure).AsPolyline();
-						vdPolyline2.VertexList.makeClosed();
+						cutterPoly = ((vdArc)(object)withFigure).AsPolyline();
+						cutterPoly.VertexList.makeClosed();
 					}
 				}
 				else
 				{
-					vdPolyline2 = (vdPolyline)vdPolyline2.Clone(Document);
+					cutterPoly = (vdPolyline)cutterPoly.Clone(Document);
 				}
-				if (vdPolyline2 == null)
+				if (cutterPoly == null)
 				{
 					return false;
 				}
-				if (!Is2D() || !vdPolyline2.Is2D())
+				if (!Is2D() || !cutterPoly.Is2D())
 				{
 					return false;
 				}
-				if (vdPolyline2.Flag != VdConstPlineFlag.PlFlagCLOSE && !vdPolyline2.VertexList.IsClosed())
+				if (cutterPoly.Flag != VdConstPlineFlag.PlFlagCLOSE && !cutterPoly.VertexList.IsClosed())
 				{
 					return false;
 				}
-				vdPolyline vdPolyline3 = (vdPolyline)Clone(Document);
+				vdPolyline ownOutline = (vdPolyline)Clone(Document);
 				// Both shapes must lie in the same plane orientation, because the vertex lists are
 				// merged directly.
-				if (!vdPolyline3.ExtrusionVector.AreEqual(vdPolyline2.ExtrusionVector))
+				if (!ownOutline.ExtrusionVector.AreEqual(cutterPoly.ExtrusionVector))
 				{
 					return false;
 				}
-				vdPolyline3.VertexList.RemoveEqualPoints();
-				vdPolyline2.VertexList.RemoveEqualPoints();
-				vdPolyline3.VertexList.RemoveInLinePoints();
-				vdPolyline2.VertexList.RemoveInLinePoints();
-				if (vdPolyline3.VertexList.Count == 0 || vdPolyline2.VertexList.Count == 0)
+				ownOutline.VertexList.RemoveEqualPoints();
+				cutterPoly.VertexList.RemoveEqualPoints();
+				ownOutline.VertexList.RemoveInLinePoints();
+				cutterPoly.VertexList.RemoveInLinePoints();
+				if (ownOutline.VertexList.Count == 0 || cutterPoly.VertexList.Count == 0)
 				{
 					return false;
 				}
-				double num2 = vdPolyline3.Area(CheckSelfIntersect: false);
-				double num3 = vdPolyline2.Area(CheckSelfIntersect: false);
-				if (num2 < 0.0)
+				double ownArea = ownOutline.Area(CheckSelfIntersect: false);
+				double cutterArea = cutterPoly.Area(CheckSelfIntersect: false);
+				if (ownArea < 0.0)
 				{
-					vdPolyline3.Reverse();
+					ownOutline.Reverse();
 				}
-				if (num3 < 0.0)
+				if (cutterArea < 0.0)
 				{
-					vdPolyline2.Reverse();
+					cutterPoly.Reverse();
 				}
-				gPoints gPoints4 = new gPoints();
-				if (!vdPolyline3.IntersectWith(vdPolyline2, VdConstInters.VdIntOnBothOperands, gPoints4))
+				gPoints boundaryCrossings = new gPoints();
+				if (!ownOutline.IntersectWith(cutterPoly, VdConstInters.VdIntOnBothOperands, boundaryCrossings))
 				{
 					return false;
 				}
-				double num4 = 0.0;
-				double num5 = 0.0;
-				for (int i = 0; i < gPoints4.Count; i++)
+				double iDist = 0.0;
+				double jDist = 0.0;
+				for (int i = 0; i < boundaryCrossings.Count; i++)
 				{
-					num4 = vdPolyline3.getDistAtPoint(gPoints4[i]);
-					for (int j = i + 1; j < gPoints4.Count; j++)
+					iDist = ownOutline.getDistAtPoint(boundaryCrossings[i]);
+					for (int j = i + 1; j < boundaryCrossings.Count; j++)
 					{
-						num5 = vdPolyline3.getDistAtPoint(gPoints4[j]);
-						if (num4 > num5)
+						jDist = ownOutline.getDistAtPoint(boundaryCrossings[j]);
+						if (iDist > jDist)
 						{
-							gPoint gPoint4 = gPoints4[i];
-							gPoints4[i] = gPoints4[j];
-							gPoints4[j] = gPoint4;
-							num4 = num5;
+							gPoint swapCrossing = boundaryCrossings[i];
+							boundaryCrossings[i] = boundaryCrossings[j];
+							boundaryCrossings[j] = swapCrossing;
+							iDist = jDist;
 						}
 					}
 				}
-				gPoints4.RemoveEqualPoints();
+				boundaryCrossings.RemoveEqualPoints();
 				// The cut is defined by one entry and one exit point; any other count is rejected.
-				if (gPoints4.Count != 2)
+				if (boundaryCrossings.Count != 2)
 				{
 					return false;
 				}
-				gPoint gPoint5 = gPoints4[0];
-				gPoint gPoint6 = gPoints4.Last();
-				if (!vdPolyline3.InsertPointAtParam(vdPolyline3.getParamAtPoint(gPoint5)))
+				gPoint entryPoint = boundaryCrossings[0];
+				gPoint exitPoint = boundaryCrossings.Last();
+				if (!ownOutline.InsertPointAtParam(ownOutline.getParamAtPoint(entryPoint)))
 				{
 					return false;
 				}
-				if (!vdPolyline3.InsertPointAtParam(vdPolyline3.getParamAtPoint(gPoint6)))
+				if (!ownOutline.InsertPointAtParam(ownOutline.getParamAtPoint(exitPoint)))
 				{
 					return false;
 				}
-				if (!vdPolyline2.InsertPointAtParam(vdPolyline2.getParamAtPoint(gPoint5)))
+				if (!cutterPoly.InsertPointAtParam(cutterPoly.getParamAtPoint(entryPoint)))
 				{
 					return false;
 				}
-				if (!vdPolyline2.InsertPointAtParam(vdPolyline2.getParamAtPoint(gPoint6)))
+				if (!cutterPoly.InsertPointAtParam(cutterPoly.getParamAtPoint(exitPoint)))
 				{
 					return false;
 				}
-				if (!vdPolyline3.SetStartVertex(gPoint5))
+				if (!ownOutline.SetStartVertex(entryPoint))
 				{
 					return false;
 				}
-				double paramAtPoint = vdPolyline3.getParamAtPoint(gPoint5);
-				double paramAtPoint2 = vdPolyline3.getParamAtPoint(gPoint6);
+				double entryParam = ownOutline.getParamAtPoint(entryPoint);
+				double exitParam = ownOutline.getParamAtPoint(exitPoint);
 				// The midpoint of this polyline between the two crossings tells which part lies
 				// inside the cutter. If it is outside, the crossing roles are swapped so the
 				// inside part is the one removed.
-				gPoint otherPoint = vdPolyline3.getPointAtParam((paramAtPoint + paramAtPoint2) / 2.0);
-				otherPoint = vdPolyline3.ECSMatrix.GetInvertion().Transform(otherPoint);
-				if (!new Region(vdPolyline2.GetSamplePoints(0, 0.0)).IsPointInside(otherPoint))
+				gPoint midPoint = ownOutline.getPointAtParam((entryParam + exitParam) / 2.0);
+				midPoint = ownOutline.ECSMatrix.GetInvertion().Transform(midPoint);
+				if (!new Region(cutterPoly.GetSamplePoints(0, 0.0)).IsPointInside(midPoint))
 				{
-					gPoint5 = gPoints4.Last();
-					gPoint6 = gPoints4[0];
+					entryPoint = boundaryCrossings.Last();
+					exitPoint = boundaryCrossings[0];
 				}
-				if (!vdPolyline3.SetStartVertex(gPoint5))
-				{
-					return false;
-				}
-				if (!vdPolyline2.SetStartVertex(gPoint5))
+				if (!ownOutline.SetStartVertex(entryPoint))
 				{
 					return false;
 				}
-				vdPolyline3.VertexList.makeClosed();
-				vdPolyline2.VertexList.makeClosed();
-				int num9 = vdPolyline3.VertexList.FindVertexPoint(gPoint6);
-				if (num9 == -1)
+				if (!cutterPoly.SetStartVertex(entryPoint))
+				{
+					return false;
+				}
+				ownOutline.VertexList.makeClosed();
+				cutterPoly.VertexList.makeClosed();
+				int exitIndex = ownOutline.VertexList.FindVertexPoint(exitPoint);
+				if (exitIndex == -1)
 				{
 					return false;
 				}
 				// Drops the vertices of this polyline up to the exit point, leaving the part from
 				// the exit round to the entry.
-				for (int k = 0; k < num9; k++)
+				for (int k = 0; k < exitIndex; k++)
 				{
-					vdPolyline3.VertexList.RemoveAt(0);
+					ownOutline.VertexList.RemoveAt(0);
 				}
-				num9 = vdPolyline2.VertexList.FindVertexPoint(gPoint6);
-				if (num9 == -1)
+				exitIndex = cutterPoly.VertexList.FindVertexPoint(exitPoint);
+				if (exitIndex == -1)
 				{
 					return false;
 				}
-				for (int k = 0; k < num9; k++)
+				for (int k = 0; k < exitIndex; k++)
 				{
-					vdPolyline2.VertexList.RemoveAt(0);
+					cutterPoly.VertexList.RemoveAt(0);
 				}
 				// The cutter's remaining part is reversed so it runs from the entry back to the
 				// exit, continuing this outline's direction.
-				vdPolyline2.VertexList.Reverse();
-				vdPolyline2.VertexList.RemoveEqualPoints();
-				vdPolyline2.VertexList.RemoveInLinePoints();
-				Vertex vertexItem = vdPolyline2.VertexList.Last();
-				int num12 = vdPolyline3.VertexList.FindVertexPoint(vertexItem);
-				if (num12 != -1)
+				cutterPoly.VertexList.Reverse();
+				cutterPoly.VertexList.RemoveEqualPoints();
+				cutterPoly.VertexList.RemoveInLinePoints();
+				Vertex vertexItem = cutterPoly.VertexList.Last();
+				int joinIndex = ownOutline.VertexList.FindVertexPoint(vertexItem);
+				if (joinIndex != -1)
 				{
 					// The joining vertex takes the bulge this polyline had there, so the segment
 					// leaving the seam keeps its original shape.
-					vdPolyline2.VertexList.Last().Bulge = vdPolyline3.VertexList[num12].Bulge;
+					cutterPoly.VertexList.Last().Bulge = ownOutline.VertexList[joinIndex].Bulge;
 				}
-				vdPolyline3.VertexList.AddRange(vdPolyline2.VertexList);
-				vdPolyline3.VertexList.RemoveEqualPoints();
-				vdPolyline3.VertexList.RemoveInLinePoints();
-				VertexList = vdPolyline3.VertexList;
+				ownOutline.VertexList.AddRange(cutterPoly.VertexList);
+				ownOutline.VertexList.RemoveEqualPoints();
+				ownOutline.VertexList.RemoveInLinePoints();
+				VertexList = ownOutline.VertexList;
 				Update();
-				flag = (VertexList.Count != 0);
+				subtracted = (VertexList.Count != 0);
 			}
 			catch
 			{
-				flag = false;
+				subtracted = false;
 			}
 			finally
 			{
 				Globals.DefaultLinearEquality = defaultLinearEquality;
 				Globals.DefaultPointEquality = defaultPointEquality;
 			}
-			return flag;
+			return subtracted;
 		}
 
 		public vdCurves Combine(vdCurve curve, CombineMode combineMode)
@@ -1294,10 +1294,10 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		public vdCurves Combine(vdCurve curve, CombineMode combineMode, double FixArcEquality)
 		{
-			vdCurves vdCurves2 = new vdCurves();
+			vdCurves combinedCurves = new vdCurves();
 			if (!Is2D())
 			{
-				return vdCurves2;
+				return combinedCurves;
 			}
 			int curveResolution = 0;
 			double pixelSize = 0.0;
@@ -1308,217 +1308,217 @@ namespace MiviTro.Professional.vdFigures
 				curveResolution = 10_000;
 				pixelSize = BoundingBox.Height / 1000.0;
 			}
-			gPoints gps2 = GetSamplePoints(curveResolution, pixelSize);
-			if (gps2.Count == 0)
+			gPoints ownSamples = GetSamplePoints(curveResolution, pixelSize);
+			if (ownSamples.Count == 0)
 			{
-				return vdCurves2;
+				return combinedCurves;
 			}
-			gPoints gps2_1 = curve.GetSamplePoints(curveResolution, pixelSize);
+			gPoints curveSamples = curve.GetSamplePoints(curveResolution, pixelSize);
 			// The other curve is moved into this polyline's ECS, so both sample sets share one
 			// coordinate system.
-			curve.ECSMatrix.Transform(gps2_1);
-			ECSMatrix.GetInvertion().Transform(gps2_1);
-			if (gps2_1.Count == 0)
+			curve.ECSMatrix.Transform(curveSamples);
+			ECSMatrix.GetInvertion().Transform(curveSamples);
+			if (curveSamples.Count == 0)
 			{
-				return vdCurves2;
+				return combinedCurves;
 			}
-			if (!gps2.IsClosed())
+			if (!ownSamples.IsClosed())
 			{
-				return vdCurves2;
+				return combinedCurves;
 			}
-			if (!gps2_1.IsClosed())
+			if (!curveSamples.IsClosed())
 			{
-				return vdCurves2;
+				return combinedCurves;
 			}
-			gps2.RemoveEqualPoints();
-			gps2_1.RemoveEqualPoints();
+			ownSamples.RemoveEqualPoints();
+			curveSamples.RemoveEqualPoints();
 			// The clipper is two-dimensional, so every point of the other curve must share this
 			// polyline's elevation.
-			double z = gps2[0].z;
-			foreach (gPoint item in gps2_1)
+			double z = ownSamples[0].z;
+			foreach (gPoint item in curveSamples)
 			{
 				if (!Globals.AreEqual(item.z, z, Globals.DefaultPointEquality))
 				{
-					return vdCurves2;
+					return combinedCurves;
 				}
 			}
 			vdArray<ClippingOperation> plOp = new vdArray<ClippingOperation>();
-			vdArray<gPoints> vdArray = new vdArray<gPoints>();
-			vdArray.AddItem(gps2);
-			vdArray.AddItem(gps2_1);
+			vdArray<gPoints> clipInputs = new vdArray<gPoints>();
+			clipInputs.AddItem(ownSamples);
+			clipInputs.AddItem(curveSamples);
 			// The CombineMode values are cast directly, so their order must match
 			// ClippingOperation.
 			plOp.AddItem((ClippingOperation)combineMode);
 			plOp.AddItem((ClippingOperation)combineMode);
-			object countoursPolygonObject = PolygonClipper.getCountoursPolygonObject(vdArray, plOp);
+			object countoursPolygonObject = PolygonClipper.getCountoursPolygonObject(clipInputs, plOp);
 			if (countoursPolygonObject == null)
 			{
-				return vdCurves2;
+				return combinedCurves;
 			}
-			vdArray<gPoints> countours = PolygonClipper.getCountours(countoursPolygonObject, vdArray);
+			vdArray<gPoints> countours = PolygonClipper.getCountours(countoursPolygonObject, clipInputs);
 			if (countours == null || countours.Count == 0)
 			{
-				return vdCurves2;
+				return combinedCurves;
 			}
 			if (FixArcEquality > 0.0)
 			{
-				vdArray<vdArc> vdArray2 = new vdArray<vdArc>();
-				vdArray<double[]> vdArray3 = new vdArray<double[]>();
+				vdArray<vdArc> sourceArcs = new vdArray<vdArc>();
+				vdArray<double[]> arcTolerances = new vdArray<double[]>();
 				for (int i = 0; i < VertexList.Count; i++)
 				{
-					vdArc vdArc2 = GetFigureAtSegmentIndex(i) as vdArc;
-					if (vdArc2 != null)
+					vdArc segmentArc = GetFigureAtSegmentIndex(i) as vdArc;
+					if (segmentArc != null)
 					{
-						vdArray2.AddItem(vdArc2);
+						sourceArcs.AddItem(segmentArc);
 					}
 				}
 				if (curve is vdPolyline)
 				{
-					vdPolyline vdPolyline2 = curve as vdPolyline;
-					for (int j = 0; j < vdPolyline2.VertexList.Count; j++)
+					vdPolyline otherPolyline = curve as vdPolyline;
+					for (int j = 0; j < otherPolyline.VertexList.Count; j++)
 					{
-						vdArc vdArc3 = vdPolyline2.GetFigureAtSegmentIndex(j) as vdArc;
-						if (vdArc3 != null)
+						vdArc curveArc = otherPolyline.GetFigureAtSegmentIndex(j) as vdArc;
+						if (curveArc != null)
 						{
-							vdArray2.AddItem(vdArc3);
+							sourceArcs.AddItem(curveArc);
 						}
 					}
 				}
 				else if (curve is vdCircle)
 				{
-					vdCircle vdCircle2 = curve as vdCircle;
-					vdArc vdArc5 = new vdArc();
-					vdArc5.Center = vdCircle2.Center;
-					vdArc5.Radius = vdCircle2.Radius;
-					vdArc5.StartAngle = 0.0;
+					vdCircle otherCircle = curve as vdCircle;
+					vdArc firstHalfArc = new vdArc();
+					firstHalfArc.Center = otherCircle.Center;
+					firstHalfArc.Radius = otherCircle.Radius;
+					firstHalfArc.StartAngle = 0.0;
 					// A circle becomes two half arcs. The angle is a decimal pi; the bulge
 					// recovery only needs the pieces to cover the circle.
-					vdArc5.EndAngle = 3.1415926535898;
-					vdArray2.AddItem(vdArc5);
-					vdArc vdArc3 = new vdArc();
-					vdArc3.Center = vdCircle2.Center;
-					vdArc3.Radius = vdCircle2.Radius;
-					vdArc3.StartAngle = 3.1415926535898;
-					vdArc3.EndAngle = 0.0;
-					vdArray2.AddItem(vdArc3);
+					firstHalfArc.EndAngle = 3.1415926535898;
+					sourceArcs.AddItem(firstHalfArc);
+					vdArc curveArc = new vdArc();
+					curveArc.Center = otherCircle.Center;
+					curveArc.Radius = otherCircle.Radius;
+					curveArc.StartAngle = 3.1415926535898;
+					curveArc.EndAngle = 0.0;
+					sourceArcs.AddItem(curveArc);
 				}
-				foreach (vdArc item in vdArray2)
+				foreach (vdArc item in sourceArcs)
 				{
-					// For each arc, num8 is the sagitta of one sampling chord and item2 a spacing
+					// For each arc, chordSagitta is the sagitta of one sampling chord and spacingTolerance a spacing
 					// tolerance derived from it. Together they decide whether consecutive contour
 					// points lie on the arc. For a 90° arc at radius 10 in 8 segments, each step
 					// is about 0.196 rad and the sagitta is about 0.048.
-					double num7 = Globals.FixAngle(Globals.FixAngle(item.EndAngle) - Globals.FixAngle(item.StartAngle));
-					int arcNumSegments = Globals.getArcNumSegments(curveResolution, pixelSize, item.Radius, num7);
-					num7 /= (double)arcNumSegments;
-					double num8 = Math.Abs(item.Radius - Math.Cos(num7 / 2.0) * item.Radius);
-					double item2 = 2.0 * num8 / Math.Tan(num7 / 4.0);
-					vdArray3.AddItem(new double[2]
+					double arcStep = Globals.FixAngle(Globals.FixAngle(item.EndAngle) - Globals.FixAngle(item.StartAngle));
+					int arcNumSegments = Globals.getArcNumSegments(curveResolution, pixelSize, item.Radius, arcStep);
+					arcStep /= (double)arcNumSegments;
+					double chordSagitta = Math.Abs(item.Radius - Math.Cos(arcStep / 2.0) * item.Radius);
+					double spacingTolerance = 2.0 * chordSagitta / Math.Tan(arcStep / 4.0);
+					arcTolerances.AddItem(new double[2]
 					{
-						num8,
-						item2
+						chordSagitta,
+						spacingTolerance
 					});
 				}
-				foreach (gPoints item5 in countours)
+				foreach (gPoints clipContour in countours)
 				{
-					Vertexes vertexes = new Vertexes();
-					for (int j = 0; j < item5.Count - 1; j++)
+					Vertexes contourVertexes = new Vertexes();
+					for (int j = 0; j < clipContour.Count - 1; j++)
 					{
 						double bulge = 0.0;
-						int num10 = 0;
-						for (int i = 0; i < vdArray2.Count; i++)
+						int runLength = 0;
+						for (int i = 0; i < sourceArcs.Count; i++)
 						{
-							vdArc vdArc6 = vdArray2[i];
+							vdArc candidateArc = sourceArcs[i];
 							// Counts how many consecutive contour points lie on the arc's circle
 							// with chords short enough to be sampling steps. A run of more than
 							// two points is treated as part of that arc.
-							while (j + num10 < item5.Count - 1)
+							while (j + runLength < clipContour.Count - 1)
 							{
-								double num12 = item5[j + num10].Distance2D(vdArc6.Center);
-								double num13 = item5[j + num10].Distance2D(item5[j + num10 + 1]);
-								if (!Globals.AreEqual(num12, vdArc6.Radius, vdArray3[i][0]))
+								double centerDist = clipContour[j + runLength].Distance2D(candidateArc.Center);
+								double chordLength = clipContour[j + runLength].Distance2D(clipContour[j + runLength + 1]);
+								if (!Globals.AreEqual(centerDist, candidateArc.Radius, arcTolerances[i][0]))
 								{
 									break;
 								}
-								if (!Globals.AreEqual(num13, 0.0, vdArray3[i][1] * 1.5))
+								if (!Globals.AreEqual(chordLength, 0.0, arcTolerances[i][1] * 1.5))
 								{
-									num10++;
+									runLength++;
 									break;
 								}
-								num10++;
-								if (j + num10 == item5.Count - 1)
+								runLength++;
+								if (j + runLength == clipContour.Count - 1)
 								{
-									num10++;
+									runLength++;
 								}
 							}
-							if (num10 > 2)
+							if (runLength > 2)
 							{
-								gPoints gPoints5 = new gPoints();
-								for (int k = 0; k < num10; k++)
+								gPoints runPoints = new gPoints();
+								for (int k = 0; k < runLength; k++)
 								{
-									gPoints5.Add(item5[j + k]);
+									runPoints.Add(clipContour[j + k]);
 								}
-								double num16 = gPoints5.Area();
-								if (!Globals.AreEqual(num16, 0.0, Globals.DefaultAreaEquality))
+								double runArea = runPoints.Area();
+								if (!Globals.AreEqual(runArea, 0.0, Globals.DefaultAreaEquality))
 								{
-									double angle = vdArc6.Center.GetAngle(gPoints5[0]);
-									double angle2 = vdArc6.Center.GetAngle(gPoints5[gPoints5.Count - 1]);
+									double runStartAngle = candidateArc.Center.GetAngle(runPoints[0]);
+									double runEndAngle = candidateArc.Center.GetAngle(runPoints[runPoints.Count - 1]);
 									// A positive area of the run means it turns the other way
 									// relative to the arc's angles, so the angles swap and the
 									// bulge sign flips.
-									if (num16 > 0.0)
+									if (runArea > 0.0)
 									{
-										double num17 = angle;
-										angle = angle2;
-										angle2 = num17;
+										double swapAngle = runStartAngle;
+										runStartAngle = runEndAngle;
+										runEndAngle = swapAngle;
 									}
-									double num18 = Globals.FixAngle(angle2 - angle);
-									bulge = Globals.Arc2BulgeChord(vdArc6.Center, vdArc6.Radius, gPoints5[0].Distance2D(gPoints5[gPoints5.Count - 1]), num18);
-									if (num16 > 0.0)
+									double runSweep = Globals.FixAngle(runEndAngle - runStartAngle);
+									bulge = Globals.Arc2BulgeChord(candidateArc.Center, candidateArc.Radius, runPoints[0].Distance2D(runPoints[runPoints.Count - 1]), runSweep);
+									if (runArea > 0.0)
 									{
 										bulge *= -1.0;
 									}
 									// Skips the interior samples of the recognised arc, so the
 									// next vertex starts at the arc's end point.
-									num10 = gPoints5.Count - 2;
+									runLength = runPoints.Count - 2;
 									break;
 								}
 							}
-							num10 = 0;
+							runLength = 0;
 						}
-						vertexes.Add(item5[j].x, item5[j].y, item5[j].z, bulge);
-						j += num10;
+						contourVertexes.Add(clipContour[j].x, clipContour[j].y, clipContour[j].z, bulge);
+						j += runLength;
 					}
-					vertexes.Add(item5[item5.Count - 1]);
-					vertexes.RemoveEqualPoints();
-					vertexes.RemoveInLinePoints();
-					if (vertexes.Count >= 2)
+					contourVertexes.Add(clipContour[clipContour.Count - 1]);
+					contourVertexes.RemoveEqualPoints();
+					contourVertexes.RemoveInLinePoints();
+					if (contourVertexes.Count >= 2)
 					{
-						vdPolyline vdPolyline3 = new vdPolyline();
-						vdPolyline3.MatchProperties(this, Document);
-						ECSMatrix.Transform(vertexes);
-						vdPolyline3.VertexList = new Vertexes(vertexes);
+						vdPolyline fixedContourPoly = new vdPolyline();
+						fixedContourPoly.MatchProperties(this, Document);
+						ECSMatrix.Transform(contourVertexes);
+						fixedContourPoly.VertexList = new Vertexes(contourVertexes);
 						// Contours with no area are dropped; they come from touching edges rather
 						// than real regions.
-						if (!Globals.AreEqual(vdPolyline3.Area(CheckSelfIntersect: false), 0.0, Globals.DefaultAreaEquality))
+						if (!Globals.AreEqual(fixedContourPoly.Area(CheckSelfIntersect: false), 0.0, Globals.DefaultAreaEquality))
 						{
-							vdCurves2.AddItem(vdPolyline3);
+							combinedCurves.AddItem(fixedContourPoly);
 						}
 					}
 				}
 			}
 			else
 			{
-				foreach (gPoints item6 in countours)
+				foreach (gPoints plainContour in countours)
 				{
-					vdPolyline vdPolyline4 = new vdPolyline();
-					vdPolyline4.MatchProperties(this, Document);
-					ECSMatrix.Transform(item6);
-					vdPolyline4.VertexList = new Vertexes(item6);
-					vdCurves2.AddItem(vdPolyline4);
+					vdPolyline plainContourPoly = new vdPolyline();
+					plainContourPoly.MatchProperties(this, Document);
+					ECSMatrix.Transform(plainContour);
+					plainContourPoly.VertexList = new Vertexes(plainContour);
+					combinedCurves.AddItem(plainContourPoly);
 				}
 			}
-			return vdCurves2;
+			return combinedCurves;
 		}
 
 		public bool GetBoundaryPolyFromPoint(gPoint origin, double equality, Keys CancelActionKey)
