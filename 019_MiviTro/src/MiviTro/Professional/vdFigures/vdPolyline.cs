@@ -1560,30 +1560,30 @@ namespace MiviTro.Professional.vdFigures
 
 		public vdCurves getOffsetCurveEx(double offsetDist, int curveResolution, double Equality)
 		{
-			vdCurves vdCurves2 = new vdCurves();
-			vdArray<Vertexes> vdArray = OffsetStatic.Offset(new Vertexes(GetSamplePoints(curveResolution, BoundingBox.Height / 1024.0)), offsetDist);
-			if (vdArray != null)
+			vdCurves exOffsetCurves = new vdCurves();
+			vdArray<Vertexes> exOffsetPieces = OffsetStatic.Offset(new Vertexes(GetSamplePoints(curveResolution, BoundingBox.Height / 1024.0)), offsetDist);
+			if (exOffsetPieces != null)
 			{
-				foreach (Vertexes item in vdArray)
+				foreach (Vertexes item in exOffsetPieces)
 				{
-					bool flag = item.IsClosed();
-					if (flag)
+					bool pieceClosed = item.IsClosed();
+					if (pieceClosed)
 					{
 						item.RemoveAt(item.Count - 1);
 					}
 					ECSMatrix.Transform(item);
-					vdPolyline vdPolyline2 = new vdPolyline();
-					vdPolyline2.SetUnRegisterDocument(Document);
-					vdPolyline2.MatchProperties(this, null);
-					vdPolyline2.VertexList = item;
-					if (flag)
+					vdPolyline piecePoly = new vdPolyline();
+					piecePoly.SetUnRegisterDocument(Document);
+					piecePoly.MatchProperties(this, null);
+					piecePoly.VertexList = item;
+					if (pieceClosed)
 					{
-						vdPolyline2.Flag = VdConstPlineFlag.PlFlagCLOSE;
+						piecePoly.Flag = VdConstPlineFlag.PlFlagCLOSE;
 					}
-					vdCurves2.AddItem(vdPolyline2);
+					exOffsetCurves.AddItem(piecePoly);
 				}
 			}
-			return vdCurves2;
+			return exOffsetCurves;
 		}
 
 		/// <summary>
@@ -1593,7 +1593,7 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		public override vdCurves getOffsetCurve(double offsetDist)
 		{
-			vdCurves vdCurves2 = new vdCurves();
+			vdCurves offsetCurves = new vdCurves();
 			Vertexes v = new Vertexes(VertexList);
 			// A closed flag is made explicit by repeating the first vertex, so the offset routine
 			// sees the closing segment.
@@ -1609,38 +1609,38 @@ namespace MiviTro.Professional.vdFigures
 			{
 				v = original;
 			}
-			vdArray<Vertexes> vdArray = OffsetStatic.Offset(v, original, offsetDist);
-			if (vdArray != null)
+			vdArray<Vertexes> offsetPieces = OffsetStatic.Offset(v, original, offsetDist);
+			if (offsetPieces != null)
 			{
-				foreach (Vertexes item in vdArray)
+				foreach (Vertexes item in offsetPieces)
 				{
-					bool flag = item.IsClosed();
-					if (flag)
+					bool isClosedPiece = item.IsClosed();
+					if (isClosedPiece)
 					{
 						item.RemoveAt(item.Count - 1);
 					}
 					ECSMatrix.Transform(item);
-					vdPolyline vdPolyline2 = new vdPolyline();
-					vdPolyline2.SetUnRegisterDocument(Document);
-					vdPolyline2.MatchProperties(this, null);
-					vdPolyline2.VertexList = item;
-					if (flag)
+					vdPolyline offsetPoly = new vdPolyline();
+					offsetPoly.SetUnRegisterDocument(Document);
+					offsetPoly.MatchProperties(this, null);
+					offsetPoly.VertexList = item;
+					if (isClosedPiece)
 					{
-						vdPolyline2.Flag = VdConstPlineFlag.PlFlagCLOSE;
+						offsetPoly.Flag = VdConstPlineFlag.PlFlagCLOSE;
 					}
 					else
 					{
-						vdPolyline2.Flag = VdConstPlineFlag.PlFlagOPEN;
+						offsetPoly.Flag = VdConstPlineFlag.PlFlagOPEN;
 					}
 					if (SPlineFlag != 0)
 					{
-						vdPolyline2.SPlineFlag = VdConstSplineFlag.SFlagFITTING;
+						offsetPoly.SPlineFlag = VdConstSplineFlag.SFlagFITTING;
 					}
-					vdPolyline2.Update();
-					vdCurves2.AddItem(vdPolyline2);
+					offsetPoly.Update();
+					offsetCurves.AddItem(offsetPoly);
 				}
 			}
-			return vdCurves2;
+			return offsetCurves;
 		}
 
 		public void getSplineData(out gPoints controlpoints, out DoubleArray knots, out DoubleArray weights, out Vector startTangent, out Vector endTangent)
@@ -1671,38 +1671,38 @@ namespace MiviTro.Professional.vdFigures
 			weights = new DoubleArray();
 			controlpoints = new gPoints();
 			FittingPoints = null;
-			gPoints gPoints3 = new gPoints();
+			gPoints vertexPoints = new gPoints();
 			foreach (Vertex item in (IEnumerable)VertexList)
 			{
-				gPoints3.Add(new gPoint(item.VertexPoint));
+				vertexPoints.Add(new gPoint(item.VertexPoint));
 			}
 			if (closedLoop)
 			{
-				gPoints3.makeClosed();
+				vertexPoints.makeClosed();
 			}
 			if (SPlineFlag == VdConstSplineFlag.SFlagFITTING)
 			{
 				Matrix invertion = ECSMatrix.GetInvertion();
-				gPoints gPoints4 = new gPoints();
-				gPoints4.AddRange(gPoints3);
-				invertion.Transform(gPoints4);
-				Matrix plane = gPoints4.GetPlane();
-				plane.Transform(gPoints4);
-				Vector startTangent2 = null;
-				Vector endTangent2 = null;
+				gPoints planarPoints = new gPoints();
+				planarPoints.AddRange(vertexPoints);
+				invertion.Transform(planarPoints);
+				Matrix plane = planarPoints.GetPlane();
+				plane.Transform(planarPoints);
+				Vector planeStartTangent = null;
+				Vector planeEndTangent = null;
 				if ((object)StartTangent != (object)null)
 				{
-					startTangent2 = new Vector(StartTangent);
-					invertion.TransformVector(startTangent2, false);
-					plane.TransformVector(startTangent2, false);
+					planeStartTangent = new Vector(StartTangent);
+					invertion.TransformVector(planeStartTangent, false);
+					plane.TransformVector(planeStartTangent, false);
 				}
 				if ((object)EndTangent != (object)null)
 				{
-					endTangent2 = new Vector(EndTangent);
-					invertion.TransformVector(endTangent2, false);
-					plane.TransformVector(endTangent2, false);
+					planeEndTangent = new Vector(EndTangent);
+					invertion.TransformVector(planeEndTangent, false);
+					plane.TransformVector(planeEndTangent, false);
 				}
-				BSpline interpolatedCubicBSpline = BSpline.GetInterpolatedCubicBSpline(gPoints4, closedLoop, 8, startTangent2, endTangent2, out startTangent, out endTangent);
+				BSpline interpolatedCubicBSpline = BSpline.GetInterpolatedCubicBSpline(planarPoints, closedLoop, 8, planeStartTangent, planeEndTangent, out startTangent, out endTangent);
 				FittingPoints = new gPoints();
 				if (interpolatedCubicBSpline != null)
 				{
@@ -1720,43 +1720,43 @@ namespace MiviTro.Professional.vdFigures
 					}
 					else
 					{
-						FittingPoints.AddRange(gPoints3);
+						FittingPoints.AddRange(vertexPoints);
 					}
 				}
 				else
 				{
-					controlpoints = gPoints3;
-					FittingPoints.AddRange(gPoints3);
+					controlpoints = vertexPoints;
+					FittingPoints.AddRange(vertexPoints);
 				}
 			}
 			else
 			{
-				ECSMatrix.GetInvertion().Transform(gPoints3);
+				ECSMatrix.GetInvertion().Transform(vertexPoints);
 				degree = 3;
 				if (SPlineFlag == VdConstSplineFlag.SFlagQUADRATIC)
 				{
 					degree = 2;
 				}
-				controlpoints.AddRange(gPoints3);
-				if (gPoints3.Count > 2)
+				controlpoints.AddRange(vertexPoints);
+				if (vertexPoints.Count > 2)
 				{
-					gPoints gPoints5 = new gPoints();
-					gPoints5.AddRange(gPoints3);
-					gPoints5.GetPlane().Transform(gPoints5);
-					BSpline bSpline2 = new BSpline(gPoints5, 8, closedLoop, degree, Weights, Knots);
-					degree = bSpline2.Degree;
-					foreach (double knot in bSpline2.Knots)
+					gPoints planarControlPoints = new gPoints();
+					planarControlPoints.AddRange(vertexPoints);
+					planarControlPoints.GetPlane().Transform(planarControlPoints);
+					BSpline controlSpline = new BSpline(planarControlPoints, 8, closedLoop, degree, Weights, Knots);
+					degree = controlSpline.Degree;
+					foreach (double knot in controlSpline.Knots)
 					{
 						knots.Add(knot);
 					}
-					foreach (double weight in bSpline2.Weights)
+					foreach (double weight in controlSpline.Weights)
 					{
 						weights.Add(weight);
 					}
 				}
 				else
 				{
-					for (int i = 0; i < gPoints3.Count + degree; i++)
+					for (int i = 0; i < vertexPoints.Count + degree; i++)
 					{
 						knots.Add(0.0);
 					}
@@ -1802,48 +1802,48 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		internal vdEntities JoinEntities(vdSelection entities, double equality, bool isHatchValidated, bool use2dcompare)
 		{
-			vdEntities vdEntities2 = new vdEntities();
+			vdEntities joinedEntities = new vdEntities();
 			if (entities == null || entities.Count == 0)
 			{
-				return vdEntities2;
+				return joinedEntities;
 			}
 			if (Document != null)
 			{
 				Document.UndoHistory.StoreUndoGroup(begin: true);
 			}
-			vdEntities vdEntities3 = new vdEntities();
+			vdEntities candidateCurves = new vdEntities();
 			foreach (vdFigure item in (IEnumerable)entities)
 			{
 				if (item is vdCurve)
 				{
-					vdEntities3.AddItem(item);
+					candidateCurves.AddItem(item);
 				}
 			}
-			bool flag;
+			bool joinedOne;
 			do
 			{
-				flag = false;
-				for (int i = 0; i < vdEntities3.Count; i++)
+				joinedOne = false;
+				for (int i = 0; i < candidateCurves.Count; i++)
 				{
 					if (isHatchValidated && VertexList.IsClosed())
 					{
 						break;
 					}
-					flag = JoinEntity((vdCurve)vdEntities3[i], equality, use2dcompare);
-					if (flag)
+					joinedOne = JoinEntity((vdCurve)candidateCurves[i], equality, use2dcompare);
+					if (joinedOne)
 					{
-						vdEntities2.AddItem(vdEntities3[i]);
-						vdEntities3.RemoveAt(i);
+						joinedEntities.AddItem(candidateCurves[i]);
+						candidateCurves.RemoveAt(i);
 						break;
 					}
 				}
 			}
-			while (flag);
+			while (joinedOne);
 			if (Document != null)
 			{
 				Document.UndoHistory.StoreUndoGroup(begin: false);
 			}
-			return vdEntities2;
+			return joinedEntities;
 		}
 
 		public vdEntities JoinEntities(vdSelection entities, double equality)
@@ -1886,84 +1886,84 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return false;
 			}
-			bool flag = false;
-			bool flag2 = true;
-			flag2 = HasBulges() || !(_figure is vdPolyline) || ((vdPolyline)_figure).SPlineFlag != 0 || ((vdPolyline)_figure).HasBulges();
+			bool oppositeExtrusion = false;
+			bool hasArcsOrSpline = true;
+			hasArcsOrSpline = HasBulges() || !(_figure is vdPolyline) || ((vdPolyline)_figure).SPlineFlag != 0 || ((vdPolyline)_figure).HasBulges();
 			if (!_figure.ExtrusionVector.AreEqual(ExtrusionVector))
 			{
-				flag = (_figure.ExtrusionVector * -1.0).AreEqual(ExtrusionVector);
-				if (!flag && flag2)
+				oppositeExtrusion = (_figure.ExtrusionVector * -1.0).AreEqual(ExtrusionVector);
+				if (!oppositeExtrusion && hasArcsOrSpline)
 				{
 					return false;
 				}
 			}
 			Matrix eCSMatrix = _figure.ECSMatrix;
-			Vertexes vertexes = new Vertexes();
+			Vertexes appendedVertexes = new Vertexes();
 			if (_figure is vdPolyline)
 			{
-				vdPolyline vdPolyline2 = (vdPolyline)_figure;
-				if (vdPolyline2.VertexList.Count <= 1)
+				vdPolyline joinPolyline = (vdPolyline)_figure;
+				if (joinPolyline.VertexList.Count <= 1)
 				{
 					return false;
 				}
-				if (vdPolyline2.SPlineFlag != 0)
+				if (joinPolyline.SPlineFlag != 0)
 				{
-					gPoints samplePoints = vdPolyline2.GetSamplePoints(0, 0.0);
+					gPoints samplePoints = joinPolyline.GetSamplePoints(0, 0.0);
 					eCSMatrix.Transform(samplePoints);
-					vertexes.AddRange(samplePoints);
+					appendedVertexes.AddRange(samplePoints);
 				}
 				else
 				{
-					vertexes.AddRange(vdPolyline2.VertexList);
+					appendedVertexes.AddRange(joinPolyline.VertexList);
 				}
 			}
 			else if (_figure is vdArc)
 			{
-				vdArc vdArc2 = (vdArc)_figure;
-				gPoint gPoint2 = new gPoint();
-				double num = Globals.Arc2Bulge(gPoint2, vdArc2.Radius, vdArc2.StartAngle, vdArc2.EndAngle);
-				if (flag)
+				vdArc joinArc = (vdArc)_figure;
+				gPoint arcCenter = new gPoint();
+				double arcBulge = Globals.Arc2Bulge(arcCenter, joinArc.Radius, joinArc.StartAngle, joinArc.EndAngle);
+				if (oppositeExtrusion)
 				{
-					num *= -1.0;
+					arcBulge *= -1.0;
 				}
-				vertexes.Add(new Vertex(gPoint.Polar(gPoint2, vdArc2.StartAngle, vdArc2.Radius), num));
-				vertexes.Add(new Vertex(gPoint.Polar(gPoint2, vdArc2.EndAngle, vdArc2.Radius), num));
-				eCSMatrix.Transform(vertexes);
+				appendedVertexes.Add(new Vertex(gPoint.Polar(arcCenter, joinArc.StartAngle, joinArc.Radius), arcBulge));
+				appendedVertexes.Add(new Vertex(gPoint.Polar(arcCenter, joinArc.EndAngle, joinArc.Radius), arcBulge));
+				eCSMatrix.Transform(appendedVertexes);
 			}
 			else
 			{
 				gPoints samplePoints2 = _figure.GetSamplePoints(0, 0.0);
 				eCSMatrix.Transform(samplePoints2);
-				vertexes.AddRange(samplePoints2);
+				appendedVertexes.AddRange(samplePoints2);
 			}
-			if (flag)
+			if (oppositeExtrusion)
 			{
-				vertexes.Reverse();
+				appendedVertexes.Reverse();
 			}
-			Vertexes vertexes2 = VertexList.Clone() as Vertexes;
-			if (vertexes2.Count > 0)
+			Vertexes ownVertexes = VertexList.Clone() as Vertexes;
+			if (ownVertexes.Count > 0)
 			{
-				gPoint vertexPoint = vertexes[0].VertexPoint;
-				gPoint vertexPoint2 = vertexes.Last().VertexPoint;
+				gPoint appendedStart = appendedVertexes[0].VertexPoint;
+				gPoint appendedEnd = appendedVertexes.Last().VertexPoint;
 				// Matching the other curve's start to this start means this list is reversed, so
 				// the join happens at this polyline's end.
-				if (AreEqualPoints(vertexPoint, vertexes2[0].VertexPoint, equality, use2dcompare))
+				if (AreEqualPoints(appendedStart, ownVertexes[0].VertexPoint, equality, use2dcompare))
 				{
-					vertexes2.Reverse();
+					ownVertexes.Reverse();
 				}
-				else if (AreEqualPoints(vertexPoint2, vertexes2[0].VertexPoint, equality, use2dcompare))
+				else if (AreEqualPoints(appendedEnd, ownVertexes[0].VertexPoint, equality, use2dcompare))
 				{
-					if (!AreEqualPoints(vertexPoint, vertexes2.Last(), equality, use2dcompare))
+					if (!AreEqualPoints(appendedStart, ownVertexes.Last(), equality, use2dcompare))
 					{
-						vertexes2.Reverse();
-						vertexes.Reverse();
+						ownVertexes.Reverse();
+						appendedVertexes.Reverse();
 					}
 				}
-				else if (!AreEqualPoints(vertexPoint, vertexes2.Last(), equality, use2dcompare))
+				else if (!AreEqualPoints(appendedStart, ownVertexes.Last(), equality, use2dcompare))
 				{
-					if (AreEqualPoints(vertexPoint2, vertexes2.Last(), equality, use2dcompare))
+					if (AreEqualPoints(appendedEnd, ownVertexes.Last(), equality, use2dcompare))
 					{
-						vertexes.Reverse();
+						appendedVertexes.Reverse();
 					}
 					else
 					{
@@ -1972,10 +1972,10 @@ namespace MiviTro.Professional.vdFigures
 				}
 				// The shared vertex is removed from this list; the appended curve supplies it
 				// again.
-				vertexes2.RemoveAt(vertexes2.Count - 1);
+				ownVertexes.RemoveAt(ownVertexes.Count - 1);
 			}
-			vertexes2.AddRange(vertexes);
-			VertexList = vertexes2;
+			ownVertexes.AddRange(appendedVertexes);
+			VertexList = ownVertexes;
 			return true;
 		}
 
@@ -1986,26 +1986,26 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		private bool SetStartVertex(gPoint pt)
 		{
-			int num = VertexList.FindVertexPoint(pt);
-			if (num == -1)
+			int newStartIndex = VertexList.FindVertexPoint(pt);
+			if (newStartIndex == -1)
 			{
 				return false;
 			}
-			Vertexes vertexes = new Vertexes(VertexList.Count);
+			Vertexes rotated = new Vertexes(VertexList.Count);
 			for (int i = 0; i < VertexList.Count; i++)
 			{
-				// The modulo wraps the index; with 5 vertices and num = 3 the new order is 3, 4,
+				// The modulo wraps the index; with 5 vertices and newStartIndex = 3 the new order is 3, 4,
 				// 0, 1, 2.
-				vertexes.Add(VertexList[(num + i) % VertexList.Count]);
+				rotated.Add(VertexList[(newStartIndex + i) % VertexList.Count]);
 			}
 			if (VertexList.IsClosed() || Flag == VdConstPlineFlag.PlFlagCLOSE)
 			{
-				if (!vertexes.IsClosed())
+				if (!rotated.IsClosed())
 				{
-					vertexes.makeClosed();
+					rotated.makeClosed();
 				}
 			}
-			VertexList = vertexes;
+			VertexList = rotated;
 			return true;
 		}
 
@@ -2017,54 +2017,54 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		private vdArray<FilletParams> GetFilletPoints(ref int index)
 		{
-			bool flag = VertexList.IsClosed() || Flag == VdConstPlineFlag.PlFlagCLOSE;
-			vdArray<FilletParams> vdArray2 = new vdArray<FilletParams>();
-			double num = 0.0;
+			bool closedOutline = VertexList.IsClosed() || Flag == VdConstPlineFlag.PlFlagCLOSE;
+			vdArray<FilletParams> cornerParams = new vdArray<FilletParams>();
+			double distSoFar = 0.0;
 			CalculateEntities();
-			vdEntities vdEntities2 = new vdEntities();
-			int num2 = -1;
+			vdEntities validSegments = new vdEntities();
+			int entityIndex = -1;
 			foreach (vdFigure mEntity in mEntities)
 			{
-				num2++;
-				vdCurve vdCurve2 = mEntity as vdCurve;
-				if (vdCurve2 == null || Globals.AreEqualLength(vdCurve2.Length(), 0.0))
+				entityIndex++;
+				vdCurve segmentCurve = mEntity as vdCurve;
+				if (segmentCurve == null || Globals.AreEqualLength(segmentCurve.Length(), 0.0))
 				{
-					if (num2 < index)
+					if (entityIndex < index)
 					{
 						index--;
 					}
 				}
 				else
 				{
-					vdEntities2.AddItem(vdCurve2);
+					validSegments.AddItem(segmentCurve);
 				}
 			}
-			for (num2 = 0; num2 < vdEntities2.Count; num2++)
+			for (entityIndex = 0; entityIndex < validSegments.Count; entityIndex++)
 			{
 				FilletParams item = default(FilletParams);
-				if (num2 == 0)
+				if (entityIndex == 0)
 				{
-					if (!flag)
+					if (!closedOutline)
 					{
-						vdCurve vdCurve3 = vdEntities2[num2] as vdCurve;
-						num += vdCurve3.Length();
-						vdArray2.AddItem(item);
+						vdCurve firstSegment = validSegments[entityIndex] as vdCurve;
+						distSoFar += firstSegment.Length();
+						cornerParams.AddItem(item);
 						continue;
 					}
-					item.curve1 = (vdEntities2[vdEntities2.Count - 1] as vdCurve);
+					item.curve1 = (validSegments[validSegments.Count - 1] as vdCurve);
 					item.ptOnCurve1 = getPointAtDist(Length() - item.curve1.Length() / 2.0);
 				}
 				else
 				{
-					item.curve1 = (vdEntities2[num2 - 1] as vdCurve);
-					item.ptOnCurve1 = getPointAtDist(num - item.curve1.Length() / 2.0);
+					item.curve1 = (validSegments[entityIndex - 1] as vdCurve);
+					item.ptOnCurve1 = getPointAtDist(distSoFar - item.curve1.Length() / 2.0);
 				}
-				item.curve2 = (vdEntities2[num2] as vdCurve);
-				item.ptOnCurve2 = getPointAtDist(num + item.curve2.Length() / 2.0);
-				num += item.curve2.Length();
-				vdArray2.AddItem(item);
+				item.curve2 = (validSegments[entityIndex] as vdCurve);
+				item.ptOnCurve2 = getPointAtDist(distSoFar + item.curve2.Length() / 2.0);
+				distSoFar += item.curve2.Length();
+				cornerParams.AddItem(item);
 			}
-			return vdArray2;
+			return cornerParams;
 		}
 
 		/// <summary>
