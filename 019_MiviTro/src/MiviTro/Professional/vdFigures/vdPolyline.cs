@@ -2083,16 +2083,16 @@ namespace MiviTro.Professional.vdFigures
 				return;
 			}
 			vdEntities entities = new vdEntities();
-			bool flag = false;
+			bool anyFilleted = false;
 			if (!ExtrusionVector.Is001())
 			{
-				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
+				vdPolyline flatCopy = (vdPolyline)Clone(Document);
 				Matrix eCSMatrix = new Matrix(ECSMatrix);
-				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, CheckMirror: false);
-				vdPolyline2.ExtrusionVector = new Vector();
-				vdPolyline2.FilletRadius(Radius);
-				eCSMatrix.Transform(vdPolyline2.VertexList, CheckMirror: false);
-				VertexList = vdPolyline2.VertexList;
+				eCSMatrix.GetInvertion().Transform(flatCopy.VertexList, CheckMirror: false);
+				flatCopy.ExtrusionVector = new Vector();
+				flatCopy.FilletRadius(Radius);
+				eCSMatrix.Transform(flatCopy.VertexList, CheckMirror: false);
+				VertexList = flatCopy.VertexList;
 				Update();
 				return;
 			}
@@ -2104,50 +2104,50 @@ namespace MiviTro.Professional.vdFigures
 			vdArray<FilletParams> filletPoints = GetFilletPoints(ref index);
 			foreach (FilletParams item in filletPoints)
 			{
-				vdArc vdArc2 = internalFilletRadius2(Radius, item.curve1, item.curve2, item.ptOnCurve1, item.ptOnCurve2);
+				vdArc filletArc = internalFilletRadius2(Radius, item.curve1, item.curve2, item.ptOnCurve1, item.ptOnCurve2);
 				entities.AddItem(item.curve1);
-				if (vdArc2 != null)
+				if (filletArc != null)
 				{
-					flag = true;
-					entities.AddItem(vdArc2);
+					anyFilleted = true;
+					entities.AddItem(filletArc);
 				}
 			}
 			if (filletPoints != null && filletPoints.Count > 0 && !entities.FindItem(filletPoints.last().curve2))
 			{
 				entities.AddItem(filletPoints.last().curve2);
 			}
-			if (flag)
+			if (anyFilleted)
 			{
 				// Non-planar polylines without bulges are rejoined from sampled segments, so the
 				// arcs turn into straight runs.
-				bool flag2 = SPlineFlag == VdConstSplineFlag.SFlagSTANDARD && !Is2D() && !HasBulges();
-				bool flag3 = false;
-				vdPolyline vdPolyline3 = new vdPolyline();
-				vdPolyline3.MatchProperties(this, Document);
-				vdPolyline3.VertexList = new Vertexes();
-				foreach (vdFigure item2 in (IEnumerable)entities)
+				bool joinSampled = SPlineFlag == VdConstSplineFlag.SFlagSTANDARD && !Is2D() && !HasBulges();
+				bool allJoined = false;
+				vdPolyline rejoinedOutline = new vdPolyline();
+				rejoinedOutline.MatchProperties(this, Document);
+				rejoinedOutline.VertexList = new Vertexes();
+				foreach (vdFigure filletEntity in (IEnumerable)entities)
 				{
-					vdCurve vdCurve2 = item2 as vdCurve;
-					if (flag2)
+					vdCurve joinCurve = filletEntity as vdCurve;
+					if (joinSampled)
 					{
-						gPoints gPoints2 = vdCurve2.GetSamplePoints(0, 0.0);
-						vdCurve2.ECSMatrix.Transform(gPoints2);
-						vdCurve2 = new vdPolyline
+						gPoints curveSamplePoints = joinCurve.GetSamplePoints(0, 0.0);
+						joinCurve.ECSMatrix.Transform(curveSamplePoints);
+						joinCurve = new vdPolyline
 						{
-							VertexList = new Vertexes(gPoints2),
-							ExtrusionVector = ((vdCurve)item2).ExtrusionVector
+							VertexList = new Vertexes(curveSamplePoints),
+							ExtrusionVector = ((vdCurve)filletEntity).ExtrusionVector
 						};
 					}
-					flag3 = vdPolyline3.JoinEntity(vdCurve2, Globals.DefaultPointEquality);
-					if (!flag3)
+					allJoined = rejoinedOutline.JoinEntity(joinCurve, Globals.DefaultPointEquality);
+					if (!allJoined)
 					{
 						break;
 					}
 				}
-				if (flag3)
+				if (allJoined)
 				{
-					vdPolyline3.VertexList.RemoveEqualPoints();
-					VertexList = vdPolyline3.VertexList;
+					rejoinedOutline.VertexList.RemoveEqualPoints();
+					VertexList = rejoinedOutline.VertexList;
 				}
 			}
 			Globals.DefaultPointEquality = defaultPointEquality;
@@ -2167,15 +2167,15 @@ namespace MiviTro.Professional.vdFigures
 			}
 			if (!ExtrusionVector.Is001())
 			{
-				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
+				vdPolyline flatPoly = (vdPolyline)Clone(Document);
 				Matrix eCSMatrix = new Matrix(ECSMatrix);
-				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, CheckMirror: false);
-				vdPolyline2.ExtrusionVector = new Vector();
-				bool result2 = vdPolyline2.FilletRadiusAtIndex(Radius, Index);
-				eCSMatrix.Transform(vdPolyline2.VertexList, CheckMirror: false);
-				VertexList = vdPolyline2.VertexList;
+				eCSMatrix.GetInvertion().Transform(flatPoly.VertexList, CheckMirror: false);
+				flatPoly.ExtrusionVector = new Vector();
+				bool filleted = flatPoly.FilletRadiusAtIndex(Radius, Index);
+				eCSMatrix.Transform(flatPoly.VertexList, CheckMirror: false);
+				VertexList = flatPoly.VertexList;
 				Update();
-				return result2;
+				return filleted;
 			}
 			vdEntities entities = new vdEntities();
 			vdArray<FilletParams> filletPoints = GetFilletPoints(ref Index);
@@ -2187,67 +2187,67 @@ namespace MiviTro.Professional.vdFigures
 			double defaultLinearEquality = Globals.DefaultLinearEquality;
 			Globals.DefaultPointEquality = 0.0001;
 			Globals.DefaultLinearEquality = 0.0001;
-			int num = 0;
-			bool flag = false;
-			vdArc vdArc2 = null;
+			int cornerIndex = 0;
+			bool indexFilleted = false;
+			vdArc cornerArc = null;
 			foreach (FilletParams item in filletPoints)
 			{
-				if (num == Index)
+				if (cornerIndex == Index)
 				{
-					vdArc2 = internalFilletRadius2(Radius, item.curve1, item.curve2, item.ptOnCurve1, item.ptOnCurve2);
+					cornerArc = internalFilletRadius2(Radius, item.curve1, item.curve2, item.ptOnCurve1, item.ptOnCurve2);
 				}
 				entities.AddItem(item.curve1);
-				if (num == Index && vdArc2 != null)
+				if (cornerIndex == Index && cornerArc != null)
 				{
-					flag = true;
-					entities.AddItem(vdArc2);
+					indexFilleted = true;
+					entities.AddItem(cornerArc);
 				}
-				num++;
+				cornerIndex++;
 			}
 			if (filletPoints != null && filletPoints.Count > 0 && !entities.FindItem(filletPoints.last().curve2))
 			{
 				entities.AddItem(filletPoints.last().curve2);
 			}
-			if (flag)
+			if (indexFilleted)
 			{
-				bool flag2 = SPlineFlag == VdConstSplineFlag.SFlagSTANDARD && !Is2D() && !HasBulges();
-				bool flag3 = false;
-				vdPolyline vdPolyline3 = new vdPolyline();
-				vdPolyline3.MatchProperties(this, Document);
-				vdPolyline3.VertexList = new Vertexes();
-				foreach (vdFigure item2 in (IEnumerable)entities)
+				bool rejoinSampled = SPlineFlag == VdConstSplineFlag.SFlagSTANDARD && !Is2D() && !HasBulges();
+				bool rejoinedAll = false;
+				vdPolyline rejoinedPoly = new vdPolyline();
+				rejoinedPoly.MatchProperties(this, Document);
+				rejoinedPoly.VertexList = new Vertexes();
+				foreach (vdFigure rejoinEntity in (IEnumerable)entities)
 				{
-					vdCurve vdCurve2 = item2 as vdCurve;
-					if (flag2)
+					vdCurve rejoinCurve = rejoinEntity as vdCurve;
+					if (rejoinSampled)
 					{
-						gPoints gPoints2 = vdCurve2.GetSamplePoints(0, 0.0);
-						vdCurve2.ECSMatrix.Transform(gPoints2);
-						vdCurve2 = new vdPolyline
+						gPoints rejoinSamples = rejoinCurve.GetSamplePoints(0, 0.0);
+						rejoinCurve.ECSMatrix.Transform(rejoinSamples);
+						rejoinCurve = new vdPolyline
 						{
-							VertexList = new Vertexes(gPoints2),
-							ExtrusionVector = ((vdCurve)item2).ExtrusionVector
+							VertexList = new Vertexes(rejoinSamples),
+							ExtrusionVector = ((vdCurve)rejoinEntity).ExtrusionVector
 						};
 					}
-					flag3 = vdPolyline3.JoinEntity(vdCurve2, Globals.DefaultPointEquality);
-					if (!flag3)
+					rejoinedAll = rejoinedPoly.JoinEntity(rejoinCurve, Globals.DefaultPointEquality);
+					if (!rejoinedAll)
 					{
 						break;
 					}
 				}
-				if (flag3)
+				if (rejoinedAll)
 				{
-					vdPolyline3.VertexList.RemoveEqualPoints();
-					VertexList = vdPolyline3.VertexList;
+					rejoinedPoly.VertexList.RemoveEqualPoints();
+					VertexList = rejoinedPoly.VertexList;
 				}
 				else
 				{
-					vdArc2 = null;
+					cornerArc = null;
 				}
 			}
 			Globals.DefaultPointEquality = defaultPointEquality;
 			Globals.DefaultLinearEquality = defaultLinearEquality;
 			Update();
-			return vdArc2 != null;
+			return cornerArc != null;
 		}
 
 		/// <summary>
@@ -2269,24 +2269,24 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return null;
 			}
-			vdCurve vdCurve2 = seg1.Clone(null) as vdCurve;
-			vdCurve vdCurve3 = seg2.Clone(null) as vdCurve;
-			IvdFillet vdFillet = seg1 as IvdFillet;
-			IvdFillet vdFillet2 = seg2 as IvdFillet;
-			if (vdFillet == null || vdFillet2 == null)
+			vdCurve seg1Copy = seg1.Clone(null) as vdCurve;
+			vdCurve seg2Copy = seg2.Clone(null) as vdCurve;
+			IvdFillet seg1Fillet = seg1 as IvdFillet;
+			IvdFillet seg2Fillet = seg2 as IvdFillet;
+			if (seg1Fillet == null || seg2Fillet == null)
 			{
 				return null;
 			}
 			vdArc arc = new vdArc();
-			bool flag = vdFillet.Fillet(Radius, ref seg2, p1, p2, out arc);
-			if (arc != null && ((!vdCurve2.PointOnCurve(arc.getStartPoint(), IsInECS: false) && !vdCurve3.PointOnCurve(arc.getStartPoint(), IsInECS: false)) || (!vdCurve2.PointOnCurve(arc.getEndPoint(), IsInECS: false) && !vdCurve3.PointOnCurve(arc.getEndPoint(), IsInECS: false)) || Globals.AreEqual(arc.Length(), 0.0, 1E-07) || !PointOnCurve(seg1.getStartPoint(), IsInECS: false) || !PointOnCurve(seg1.getEndPoint(), IsInECS: false) || !PointOnCurve(seg2.getStartPoint(), IsInECS: false) || !PointOnCurve(seg2.getEndPoint(), IsInECS: false)))
+			bool filletDone = seg1Fillet.Fillet(Radius, ref seg2, p1, p2, out arc);
+			if (arc != null && ((!seg1Copy.PointOnCurve(arc.getStartPoint(), IsInECS: false) && !seg2Copy.PointOnCurve(arc.getStartPoint(), IsInECS: false)) || (!seg1Copy.PointOnCurve(arc.getEndPoint(), IsInECS: false) && !seg2Copy.PointOnCurve(arc.getEndPoint(), IsInECS: false)) || Globals.AreEqual(arc.Length(), 0.0, 1E-07) || !PointOnCurve(seg1.getStartPoint(), IsInECS: false) || !PointOnCurve(seg1.getEndPoint(), IsInECS: false) || !PointOnCurve(seg2.getStartPoint(), IsInECS: false) || !PointOnCurve(seg2.getEndPoint(), IsInECS: false)))
 			{
 				arc = null;
-				seg1.MatchProperties(vdCurve2, Document);
-				seg2.MatchProperties(vdCurve3, Document);
-				flag = false;
+				seg1.MatchProperties(seg1Copy, Document);
+				seg2.MatchProperties(seg2Copy, Document);
+				filletDone = false;
 			}
-			if (!flag)
+			if (!filletDone)
 			{
 				return null;
 			}
@@ -2301,29 +2301,29 @@ namespace MiviTro.Professional.vdFigures
 		public bool Fillet(double Radius, ref vdCurve withObject, gPoint pointOnThis, gPoint pointOnWithObject, out vdArc arc)
 		{
 			arc = null;
-			int num = SegmentIndexFromPoint(pointOnThis, Globals.DefaultPointEquality);
-			if (num == -1)
+			int thisSegIndex = SegmentIndexFromPoint(pointOnThis, Globals.DefaultPointEquality);
+			if (thisSegIndex == -1)
 			{
 				return false;
 			}
-			vdCurve figureAtSegmentIndex = GetFigureAtSegmentIndex(num);
-			if (figureAtSegmentIndex == null)
+			vdCurve thisSegment = GetFigureAtSegmentIndex(thisSegIndex);
+			if (thisSegment == null)
 			{
 				return false;
 			}
-			IvdFillet vdFillet = figureAtSegmentIndex as IvdFillet;
-			if (vdFillet == null)
+			IvdFillet thisSegFillet = thisSegment as IvdFillet;
+			if (thisSegFillet == null)
 			{
 				return false;
 			}
-			vdPolyline vdPolyline2 = new vdPolyline();
+			vdPolyline withPoly = new vdPolyline();
 			if (withObject is vdLine)
 			{
-				vdPolyline2 = ((vdLine)(object)withObject).AsPolyline();
+				withPoly = ((vdLine)(object)withObject).AsPolyline();
 			}
 			else if (withObject is vdArc)
 			{
-				vdPolyline2 = ((vdArc)(object)withObject).AsPolyline();
+				withPoly = ((vdArc)(object)withObject).AsPolyline();
 			}
 			else
 			{
@@ -2331,59 +2331,59 @@ namespace MiviTro.Professional.vdFigures
 				{
 					return false;
 				}
-				vdPolyline2 = (vdPolyline)withObject;
+				withPoly = (vdPolyline)withObject;
 			}
-			int num2 = vdPolyline2.SegmentIndexFromPoint(pointOnThis, Globals.DefaultPointEquality);
-			if (num2 == -1)
+			int withSegIndex = withPoly.SegmentIndexFromPoint(pointOnThis, Globals.DefaultPointEquality);
+			if (withSegIndex == -1)
 			{
 				return false;
 			}
-			vdCurve figureAtSegmentIndex2 = vdPolyline2.GetFigureAtSegmentIndex(num2);
-			if (figureAtSegmentIndex2 == null)
+			vdCurve withSegment = withPoly.GetFigureAtSegmentIndex(withSegIndex);
+			if (withSegment == null)
 			{
 				return false;
 			}
-			if (!(figureAtSegmentIndex2 is IvdFillet))
+			if (!(withSegment is IvdFillet))
 			{
 				return false;
 			}
-			if (!vdFillet.Fillet(Radius, ref figureAtSegmentIndex2, pointOnThis, pointOnWithObject, out arc))
+			if (!thisSegFillet.Fillet(Radius, ref withSegment, pointOnThis, pointOnWithObject, out arc))
 			{
 				return false;
 			}
-			vdSelection vdSelection2 = new vdSelection();
-			vdSelection2.AddItem(vdFillet);
-			int num3 = GetNumSegments();
-			for (int i = 0; i < num3; i++)
+			vdSelection joinSet = new vdSelection();
+			joinSet.AddItem(thisSegFillet);
+			int thisSegCount = GetNumSegments();
+			for (int i = 0; i < thisSegCount; i++)
 			{
-				if (i != num)
+				if (i != thisSegIndex)
 				{
-					vdSelection2.AddItem(GetSegmentAtIndex(i));
+					joinSet.AddItem(GetSegmentAtIndex(i));
 				}
 			}
 			if (arc != null)
 			{
-				vdSelection2.AddItem(arc);
+				joinSet.AddItem(arc);
 			}
-			int num4 = vdPolyline2.GetNumSegments();
-			for (int i = 0; i < num4; i++)
+			int withSegCount = withPoly.GetNumSegments();
+			for (int i = 0; i < withSegCount; i++)
 			{
-				if (i == num2)
+				if (i == withSegIndex)
 				{
-					vdSelection2.AddItem(figureAtSegmentIndex2);
+					joinSet.AddItem(withSegment);
 				}
 				else
 				{
-					vdSelection2.AddItem(vdPolyline2.GetSegmentAtIndex(i));
+					joinSet.AddItem(withPoly.GetSegmentAtIndex(i));
 				}
 			}
-			vdPolyline vdPolyline3 = new vdPolyline();
-			vdEntities vdEntities2 = vdPolyline3.JoinEntities(vdSelection2, 0.0001, isHatchValidated: false, use2dcompare: true);
-			if (vdEntities2.Count <= 0 || vdPolyline3.VertexList.Count <= 0)
+			vdPolyline joinedPoly = new vdPolyline();
+			vdEntities joinedParts = joinedPoly.JoinEntities(joinSet, 0.0001, isHatchValidated: false, use2dcompare: true);
+			if (joinedParts.Count <= 0 || joinedPoly.VertexList.Count <= 0)
 			{
 				return false;
 			}
-			VertexList = vdPolyline3.VertexList;
+			VertexList = joinedPoly.VertexList;
 			Update();
 			return true;
 		}
