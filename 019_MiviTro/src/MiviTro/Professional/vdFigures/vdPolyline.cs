@@ -2443,46 +2443,46 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return GetSamplePointsThis(0, 0.0).Length();
 			}
-			bool flag = Is2D();
+			bool isPlanar = Is2D();
 			Matrix invertion = ECSMatrix.GetInvertion();
-			Vertexes vertexes = (Vertexes)mVertexes.Clone();
-			invertion.Transform(vertexes);
-			double num = 0.0;
-			gPoint gPoint2 = default(gPoint);
-			double num2 = 0.0;
-			double num3 = 0.0;
-			double num4 = 0.0;
-			for (int i = 0; i < vertexes.Count; i++)
+			Vertexes ecsVertexes = (Vertexes)mVertexes.Clone();
+			invertion.Transform(ecsVertexes);
+			double totalLength = 0.0;
+			gPoint segCenter = default(gPoint);
+			double segRadius = 0.0;
+			double segStartAngle = 0.0;
+			double segEndAngle = 0.0;
+			for (int i = 0; i < ecsVertexes.Count; i++)
 			{
-				Vertex vertexItem = vertexes[i];
-				Vertex vertexItem2;
-				if (i == vertexes.Count - 1)
+				Vertex thisVertex = ecsVertexes[i];
+				Vertex nextVertex;
+				if (i == ecsVertexes.Count - 1)
 				{
 					if (Flag != VdConstPlineFlag.PlFlagCLOSE)
 					{
 						continue;
 					}
-					vertexItem2 = vertexes[0];
+					nextVertex = ecsVertexes[0];
 				}
 				else
 				{
-					vertexItem2 = vertexes[i + 1];
+					nextVertex = ecsVertexes[i + 1];
 				}
-				bool flag2 = false;
-				if (flag)
+				bool isArcSegment = false;
+				if (isPlanar)
 				{
-					flag2 = Globals.Bulge2Arc(vertexItem, vertexItem2, out gPoint2, out num2, out num3, out num4);
+					isArcSegment = Globals.Bulge2Arc(thisVertex, nextVertex, out segCenter, out segRadius, out segStartAngle, out segEndAngle);
 				}
-				if (!flag2)
+				if (!isArcSegment)
 				{
-					num += vertexItem.Distance3D(vertexItem2);
+					totalLength += thisVertex.Distance3D(nextVertex);
 				}
 				else
 				{
-					num += num2 * Globals.FixAngle(num4 - num3);
+					totalLength += segRadius * Globals.FixAngle(segEndAngle - segStartAngle);
 				}
 			}
-			return num;
+			return totalLength;
 		}
 
 		public override double getFirstOffsetParam()
@@ -2572,34 +2572,34 @@ namespace MiviTro.Professional.vdFigures
 			}
 			if (SPlineFlag != 0)
 			{
-				gPoint gPoint2 = GetSamplePointsThis(128, 0.0).getPointAtDist3d(param);
-				return ECSMatrix.Transform(gPoint2);
+				gPoint splinePoint = GetSamplePointsThis(128, 0.0).getPointAtDist3d(param);
+				return ECSMatrix.Transform(splinePoint);
 			}
 			CalculateEntities();
 			if (mEntities == null)
 			{
 				return null;
 			}
-			double num = 0.0;
-			double num2 = 0.0;
-			int num3 = 0;
-			foreach (vdCurve vdCurve2 in mEntities)
+			double distBefore = 0.0;
+			double segLength = 0.0;
+			int segVertexIndex = 0;
+			foreach (vdCurve segCurve in mEntities)
 			{
-				num2 = vdCurve2.Length();
-				if (num + num2 > param)
+				segLength = segCurve.Length();
+				if (distBefore + segLength > param)
 				{
 					// An arc segment from a vertex with negative bulge runs in the opposite
 					// angular direction to the polyline, so the distance is measured from the
 					// arc's far end. For an arc of length 10 entered at accumulated distance 30,
 					// param 33 maps to 10 - 3 = 7 along the arc.
-					if (vdCurve2 is vdArc && mVertexes[num3].Bulge < 0.0)
+					if (segCurve is vdArc && mVertexes[segVertexIndex].Bulge < 0.0)
 					{
-						return vdCurve2.getPointAtDist(num2 - (param - num));
+						return segCurve.getPointAtDist(segLength - (param - distBefore));
 					}
-					return vdCurve2.getPointAtDist(param - num);
+					return segCurve.getPointAtDist(param - distBefore);
 				}
-				num += num2;
-				num3++;
+				distBefore += segLength;
+				segVertexIndex++;
 			}
 			// Reached when param lies past the summed segment length even though IsParamValid
 			// accepted it, for example on an open polyline whose last vertex adds no segment.
@@ -2655,26 +2655,26 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return 0.0;
 			}
-			double num = 0.0;
-			int num2 = 0;
-			foreach (vdCurve vdCurve2 in mEntities)
+			double paramSoFar = 0.0;
+			int pointVertexIndex = 0;
+			foreach (vdCurve pointSegment in mEntities)
 			{
-				if (vdCurve2.PointOnCurve(pt, IsInECS: false))
+				if (pointSegment.PointOnCurve(pt, IsInECS: false))
 				{
 					// Mirrors the reversed-arc handling in getPointAtParam so that both directions
 					// agree: the distance along a negative-bulge arc is counted from its end.
-					if (vdCurve2 is vdArc && mVertexes[num2].Bulge < 0.0)
+					if (pointSegment is vdArc && mVertexes[pointVertexIndex].Bulge < 0.0)
 					{
-						num += vdCurve2.Length() - vdCurve2.getDistAtPoint(pt);
+						paramSoFar += pointSegment.Length() - pointSegment.getDistAtPoint(pt);
 					}
 					else
 					{
-						num += vdCurve2.getDistAtPoint(pt);
+						paramSoFar += pointSegment.getDistAtPoint(pt);
 					}
-					return num;
+					return paramSoFar;
 				}
-				num += vdCurve2.Length();
-				num2++;
+				paramSoFar += pointSegment.Length();
+				pointVertexIndex++;
 			}
 			throw new vdGeneralException("Wrong input param.");
 		}
@@ -2713,12 +2713,12 @@ namespace MiviTro.Professional.vdFigures
 		{
 			bulge = 0.0;
 			PreviousBulge = 0.0;
-			int num = SegmentIndexFromParam(param);
-			if (num == -1)
+			int bulgeSegIndex = SegmentIndexFromParam(param);
+			if (bulgeSegIndex == -1)
 			{
 				return false;
 			}
-			vdCurve figureAtSegmentIndex = GetFigureAtSegmentIndex(num);
+			vdCurve figureAtSegmentIndex = GetFigureAtSegmentIndex(bulgeSegIndex);
 			if (figureAtSegmentIndex == null)
 			{
 				return false;
@@ -2727,31 +2727,31 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return true;
 			}
-			vdArc vdArc2 = figureAtSegmentIndex as vdArc;
-			if (vdArc2 == null)
+			vdArc segArc = figureAtSegmentIndex as vdArc;
+			if (segArc == null)
 			{
 				return true;
 			}
 			gPoint pt = getPointAtParam(param);
-			gPoint vertexPoint = new gPoint(VertexList[num].VertexPoint);
-			gPoint a = figureAtSegmentIndex.getStartPoint();
-			Matrix invertion = vdArc2.ECSMatrix.GetInvertion();
-			gPoint center = invertion.Transform(vdArc2.Center);
+			gPoint vertexPoint = new gPoint(VertexList[bulgeSegIndex].VertexPoint);
+			gPoint segStart = figureAtSegmentIndex.getStartPoint();
+			Matrix invertion = segArc.ECSMatrix.GetInvertion();
+			gPoint center = invertion.Transform(segArc.Center);
 			pt = invertion.Transform(pt);
 			double angle = Globals.GetAngle(center, pt);
 			// When the exploded arc starts at the segment's vertex, the arc and the polyline run
 			// the same way. Otherwise the arc was built reversed, so the two halves swap and their
 			// bulges change sign.
-			if (a.AreEqual(vertexPoint, Globals.DefaultPointEquality))
+			if (segStart.AreEqual(vertexPoint, Globals.DefaultPointEquality))
 			{
-				PreviousBulge = Globals.Arc2Bulge(new gPoint(), vdArc2.Radius, vdArc2.StartAngle, angle);
-				bulge = Globals.Arc2Bulge(new gPoint(), vdArc2.Radius, angle, vdArc2.EndAngle);
+				PreviousBulge = Globals.Arc2Bulge(new gPoint(), segArc.Radius, segArc.StartAngle, angle);
+				bulge = Globals.Arc2Bulge(new gPoint(), segArc.Radius, angle, segArc.EndAngle);
 			}
 			else
 			{
-				bulge = Globals.Arc2Bulge(new gPoint(), vdArc2.Radius, vdArc2.StartAngle, angle);
+				bulge = Globals.Arc2Bulge(new gPoint(), segArc.Radius, segArc.StartAngle, angle);
 				bulge *= -1.0;
-				PreviousBulge = Globals.Arc2Bulge(new gPoint(), vdArc2.Radius, angle, vdArc2.EndAngle);
+				PreviousBulge = Globals.Arc2Bulge(new gPoint(), segArc.Radius, angle, segArc.EndAngle);
 				PreviousBulge *= -1.0;
 			}
 			return true;
@@ -2773,27 +2773,27 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return -1;
 			}
-			double num = getDistAtParam(param);
+			double targetDist = getDistAtParam(param);
 			CalculateEntities();
 			if (mEntities == null)
 			{
 				return -1;
 			}
-			double num2 = 0.0;
-			double num3 = 0.0;
-			int num4 = 0;
+			double lengthBefore = 0.0;
+			double entityLength = 0.0;
+			int segmentIndex = 0;
 			foreach (object mEntity in mEntities)
 			{
-				num3 = ((vdCurve)mEntity).Length();
+				entityLength = ((vdCurve)mEntity).Length();
 				// Subtracting the tolerance makes a param sitting exactly on an interior vertex
 				// select the following segment; the first test keeps the end point of the whole
 				// curve from falling off the last segment.
-				if ((num4 == mEntities.Count - 1 && Globals.AreEqual(num2 + num3, num, Globals.DefaultLinearEquality)) || num2 + num3 - Globals.DefaultLinearEquality > num)
+				if ((segmentIndex == mEntities.Count - 1 && Globals.AreEqual(lengthBefore + entityLength, targetDist, Globals.DefaultLinearEquality)) || lengthBefore + entityLength - Globals.DefaultLinearEquality > targetDist)
 				{
-					return num4;
+					return segmentIndex;
 				}
-				num2 += num3;
-				num4++;
+				lengthBefore += entityLength;
+				segmentIndex++;
 			}
 			return -1;
 		}
@@ -2812,15 +2812,15 @@ namespace MiviTro.Professional.vdFigures
 			}
 			else
 			{
-				int num = SegmentIndexFromParam(param);
-				if (num == -1)
+				int insertSegIndex = SegmentIndexFromParam(param);
+				if (insertSegIndex == -1)
 				{
 					result = false;
 				}
 				else
 				{
-					gPoint gPoint2 = getPointAtParam(param);
-					if (mVertexes.FindVertexPoint(gPoint2) != -1)
+					gPoint insertPoint = getPointAtParam(param);
+					if (mVertexes.FindVertexPoint(insertPoint) != -1)
 					{
 						result = true;
 					}
@@ -2837,8 +2837,8 @@ namespace MiviTro.Professional.vdFigures
 							// The bulge must be set before InsertVertex, because the index num
 							// still refers to the start vertex of the segment being split only
 							// until the new vertex is inserted after it.
-							VertexList[num].Bulge = PreviousBulge;
-							InsertVertex(num, new Vertex(gPoint2, bulge));
+							VertexList[insertSegIndex].Bulge = PreviousBulge;
+							InsertVertex(insertSegIndex, new Vertex(insertPoint, bulge));
 							Update();
 							result = true;
 						}
@@ -2866,9 +2866,9 @@ namespace MiviTro.Professional.vdFigures
 			}
 			if (param1 > param2)
 			{
-				double num = param1;
+				double swapParam = param1;
 				param1 = param2;
-				param2 = num;
+				param2 = swapParam;
 			}
 			if (GetSamplePoints(0, 0.0).IsClosed())
 			{
@@ -2894,18 +2894,18 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return null;
 			}
-			gPoint closestPointTo = getClosestPointTo(p1);
-			gPoint closestPointTo2 = getClosestPointTo(p2);
-			if (closestPointTo == null || closestPointTo2 == null)
+			gPoint closestTo1 = getClosestPointTo(p1);
+			gPoint closestTo2 = getClosestPointTo(p2);
+			if (closestTo1 == null || closestTo2 == null)
 			{
 				return null;
 			}
-			double num = default(double);
-			double num2 = default(double);
+			double subParam1 = default(double);
+			double subParam2 = default(double);
 			try
 			{
-				num = getParamAtPoint(closestPointTo);
-				num2 = getParamAtPoint(closestPointTo2);
+				subParam1 = getParamAtPoint(closestTo1);
+				subParam2 = getParamAtPoint(closestTo2);
 				getStartParam();
 				getEndParam();
 			}
@@ -2913,13 +2913,13 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return null;
 			}
-			if (num > num2)
+			if (subParam1 > subParam2)
 			{
-				double num3 = num;
-				num = num2;
-				num2 = num3;
+				double swapSubParam = subParam1;
+				subParam1 = subParam2;
+				subParam2 = swapSubParam;
 			}
-			return getSubPoly(num, num2);
+			return getSubPoly(subParam1, subParam2);
 		}
 
 		/// <summary>
@@ -2934,65 +2934,65 @@ namespace MiviTro.Professional.vdFigures
 			param2 = Math.Min(Math.Max(startParam, param2), endParam);
 			if (param1 > param2)
 			{
-				double num = param1;
+				double swapValue = param1;
 				param1 = param2;
-				param2 = num;
+				param2 = swapValue;
 			}
 			gPoint startPoint = getStartPoint();
-			gPoint gPoint2 = getPointAtParam(param1 + getFirstOffsetParam());
-			gPoint pointAtParam = getPointAtParam(param2 + getFirstOffsetParam());
+			gPoint subStart = getPointAtParam(param1 + getFirstOffsetParam());
+			gPoint subEnd = getPointAtParam(param2 + getFirstOffsetParam());
 			getEndPoint();
-			if (startPoint == null || gPoint2 == null)
+			if (startPoint == null || subStart == null)
 			{
 				return null;
 			}
-			vdPolyline vdPolyline2 = new vdPolyline();
-			vdPolyline2.MatchProperties(this, null);
-			if (vdPolyline2.Flag == VdConstPlineFlag.PlFlagCLOSE)
+			vdPolyline splitCopy = new vdPolyline();
+			splitCopy.MatchProperties(this, null);
+			if (splitCopy.Flag == VdConstPlineFlag.PlFlagCLOSE)
 			{
-				vdPolyline2.VertexList.Add(new Vertex(VertexList[0]));
+				splitCopy.VertexList.Add(new Vertex(VertexList[0]));
 			}
-			vdPolyline2.Flag = VdConstPlineFlag.PlFlagOPEN;
-			vdPolyline2.Update();
+			splitCopy.Flag = VdConstPlineFlag.PlFlagOPEN;
+			splitCopy.Update();
 			double paramAtDist = param1 + getFirstOffsetParam();
 			double paramAtDist2 = param2 + getFirstOffsetParam();
-			if (!vdPolyline2.InsertPointAtParam(paramAtDist))
+			if (!splitCopy.InsertPointAtParam(paramAtDist))
 			{
 				return null;
 			}
-			if (!vdPolyline2.InsertPointAtParam(paramAtDist2))
+			if (!splitCopy.InsertPointAtParam(paramAtDist2))
 			{
 				return null;
 			}
-			Vertexes vertexes = new Vertexes();
-			vertexes.AddRange(vdPolyline2.VertexList);
-			int startIndex = vertexes.FindVertexPoint(gPoint2);
-			int num2 = vertexes.FindVertexPoint(pointAtParam);
+			Vertexes splitVertexes = new Vertexes();
+			splitVertexes.AddRange(splitCopy.VertexList);
+			int startIndex = splitVertexes.FindVertexPoint(subStart);
+			int endIndex = splitVertexes.FindVertexPoint(subEnd);
 			// On a closed list the end point equals the start vertex; a positive param2 that finds
 			// index 0 means the closing vertex.
-			if (param2 > 0.0 && num2 == 0 && vertexes.IsClosed())
+			if (param2 > 0.0 && endIndex == 0 && splitVertexes.IsClosed())
 			{
-				num2 = vertexes.Count - 1;
+				endIndex = splitVertexes.Count - 1;
 			}
-			if (startIndex == -1 || num2 == -1)
-			{
-				return null;
-			}
-			Vertexes vertexes2 = new Vertexes();
-			for (int num3 = startIndex; num3 <= num2; num3++)
-			{
-				vertexes2.Add(new Vertex(vertexes[num3]));
-			}
-			vdPolyline vdPolyline3 = new vdPolyline();
-			vdPolyline3.SetUnRegisterDocument(Document);
-			vdPolyline3.MatchProperties(this, null);
-			vdPolyline3.VertexList = vertexes2;
-			vdPolyline3.Flag = VdConstPlineFlag.PlFlagOPEN;
-			if (Globals.AreEqual(vdPolyline3.Length(), 0.0, Globals.DefaultLinearEquality))
+			if (startIndex == -1 || endIndex == -1)
 			{
 				return null;
 			}
-			return vdPolyline3;
+			Vertexes subVertexes = new Vertexes();
+			for (int vertexIdx = startIndex; vertexIdx <= endIndex; vertexIdx++)
+			{
+				subVertexes.Add(new Vertex(splitVertexes[vertexIdx]));
+			}
+			vdPolyline subPoly = new vdPolyline();
+			subPoly.SetUnRegisterDocument(Document);
+			subPoly.MatchProperties(this, null);
+			subPoly.VertexList = subVertexes;
+			subPoly.Flag = VdConstPlineFlag.PlFlagOPEN;
+			if (Globals.AreEqual(subPoly.Length(), 0.0, Globals.DefaultLinearEquality))
+			{
+				return null;
+			}
+			return subPoly;
 		}
 
 		/// <summary>
