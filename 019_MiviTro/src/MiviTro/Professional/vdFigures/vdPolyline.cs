@@ -3002,42 +3002,42 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		private DoubleArray FixedWidths(Vertexes v)
 		{
-			DoubleArray doubleArray = new DoubleArray();
+			DoubleArray widthPairs = new DoubleArray();
 			if (!HasWidths())
 			{
-				return doubleArray;
+				return widthPairs;
 			}
 			for (int i = 0; i < v.Count; i++)
 			{
-				double num = -1.0;
-				double num2 = -1.0;
+				double vertexStartWidth = -1.0;
+				double vertexEndWidth = -1.0;
 				try
 				{
-					double paramAtPoint = getParamAtPoint(v[i]);
-					int num3 = SegmentIndexFromParam(paramAtPoint);
-					if (num3 >= 0)
+					double vertexParam = getParamAtPoint(v[i]);
+					int segIdx = SegmentIndexFromParam(vertexParam);
+					if (segIdx >= 0)
 					{
-						double paramAtPoint2 = getParamAtPoint(VertexList[num3]);
-						double num4 = 0.0;
-						num4 = ((num3 != VertexList.Count - 1) ? getParamAtPoint(VertexList[num3 + 1]) : Length());
-						double num5 = Widths[num3 * 2];
-						double num6 = Widths[num3 * 2 + 1];
-						double num7 = (paramAtPoint - paramAtPoint2) * (num6 - num5) / (num4 - paramAtPoint2);
-						num = num5 + num7;
-						num2 = num6;
-						if (num7 > Globals.DefaultLinearEquality && doubleArray.Count > 0)
+						double segStartParam = getParamAtPoint(VertexList[segIdx]);
+						double segEndParam = 0.0;
+						segEndParam = ((segIdx != VertexList.Count - 1) ? getParamAtPoint(VertexList[segIdx + 1]) : Length());
+						double segStartWidth = Widths[segIdx * 2];
+						double segEndWidth = Widths[segIdx * 2 + 1];
+						double widthDelta = (vertexParam - segStartParam) * (segEndWidth - segStartWidth) / (segEndParam - segStartParam);
+						vertexStartWidth = segStartWidth + widthDelta;
+						vertexEndWidth = segEndWidth;
+						if (widthDelta > Globals.DefaultLinearEquality && widthPairs.Count > 0)
 						{
-							doubleArray[doubleArray.Count - 1] -= num6 - num5 - num7;
+							widthPairs[widthPairs.Count - 1] -= segEndWidth - segStartWidth - widthDelta;
 						}
 					}
 				}
 				catch
 				{
 				}
-				doubleArray.Add(num);
-				doubleArray.Add(num2);
+				widthPairs.Add(vertexStartWidth);
+				widthPairs.Add(vertexEndWidth);
 			}
-			return doubleArray;
+			return widthPairs;
 		}
 
 		internal bool BreakInternal(double param1, double param2, out vdFigure newEntity)
@@ -3056,10 +3056,10 @@ namespace MiviTro.Professional.vdFigures
 			newEntity = null;
 			bool result = false;
 			gPoint startPoint = getStartPoint();
-			gPoint gPoint2 = getPointAtParam(param1 + getFirstOffsetParam());
-			gPoint pointAtParam = getPointAtParam(param2 + getFirstOffsetParam());
+			gPoint breakStart = getPointAtParam(param1 + getFirstOffsetParam());
+			gPoint breakEnd = getPointAtParam(param2 + getFirstOffsetParam());
 			getEndPoint();
-			if (startPoint == null || gPoint2 == null)
+			if (startPoint == null || breakStart == null)
 			{
 				return false;
 			}
@@ -3067,77 +3067,77 @@ namespace MiviTro.Professional.vdFigures
 			{
 				Document.UndoHistory.StoreUndoGroup(begin: true);
 			}
-			vdPolyline vdPolyline2 = new vdPolyline();
-			vdPolyline2.MatchProperties(this, null);
-			if (vdPolyline2.Flag == VdConstPlineFlag.PlFlagCLOSE)
+			vdPolyline workCopy = new vdPolyline();
+			workCopy.MatchProperties(this, null);
+			if (workCopy.Flag == VdConstPlineFlag.PlFlagCLOSE)
 			{
-				vdPolyline2.VertexList.Add(new Vertex(VertexList[0]));
+				workCopy.VertexList.Add(new Vertex(VertexList[0]));
 			}
-			vdPolyline2.Flag = VdConstPlineFlag.PlFlagOPEN;
-			vdPolyline2.Update();
+			workCopy.Flag = VdConstPlineFlag.PlFlagOPEN;
+			workCopy.Update();
 			double defaultPointEquality = Globals.DefaultPointEquality;
 			// Vertex matching during the break uses the break tolerance; the previous point
 			// equality is restored before returning.
 			Globals.DefaultPointEquality = Globals.DefaultBreakEquality;
-			if (vdPolyline2.InsertPointAtParam(param1 + getFirstOffsetParam()) && vdPolyline2.InsertPointAtParam(param2 + getFirstOffsetParam()))
+			if (workCopy.InsertPointAtParam(param1 + getFirstOffsetParam()) && workCopy.InsertPointAtParam(param2 + getFirstOffsetParam()))
 			{
-				Vertexes vertexes = new Vertexes();
-				vertexes.AddRange(vdPolyline2.VertexList);
-				int num = vertexes.FindVertexPoint(gPoint2);
-				int num2 = vertexes.FindVertexPoint(pointAtParam);
-				if (num != -1 && num2 != -1)
+				Vertexes allVertexes = new Vertexes();
+				allVertexes.AddRange(workCopy.VertexList);
+				int breakStartIndex = allVertexes.FindVertexPoint(breakStart);
+				int breakEndIndex = allVertexes.FindVertexPoint(breakEnd);
+				if (breakStartIndex != -1 && breakEndIndex != -1)
 				{
-					Vertexes vertexes2 = new Vertexes();
-					Vertexes vertexes3 = new Vertexes();
-					for (int i = 0; i <= num; i++)
+					Vertexes headVertexes = new Vertexes();
+					Vertexes tailVertexes = new Vertexes();
+					for (int i = 0; i <= breakStartIndex; i++)
 					{
-						vertexes2.Add(new Vertex(vertexes[i]));
+						headVertexes.Add(new Vertex(allVertexes[i]));
 					}
-					for (int i = num2; i < vertexes.Count; i++)
+					for (int i = breakEndIndex; i < allVertexes.Count; i++)
 					{
-						vertexes3.Add(new Vertex(vertexes[i]));
+						tailVertexes.Add(new Vertex(allVertexes[i]));
 					}
-					Vertexes vertexes4 = null;
-					if (JoinPoints && Globals.AreEqualPoint(vertexes2[0], vertexes3.Last()))
+					Vertexes rejoinedVertexes = null;
+					if (JoinPoints && Globals.AreEqualPoint(headVertexes[0], tailVertexes.Last()))
 					{
-						vertexes2.Reverse();
-						vertexes3.Reverse();
-						vertexes4 = Vertexes.Join(vertexes2, vertexes3);
+						headVertexes.Reverse();
+						tailVertexes.Reverse();
+						rejoinedVertexes = Vertexes.Join(headVertexes, tailVertexes);
 						if (Globals.AreEqualLength(param1, param2))
 						{
-							vertexes4.RemoveAt(num2);
+							rejoinedVertexes.RemoveAt(breakEndIndex);
 						}
-						vertexes4.Reverse();
+						rejoinedVertexes.Reverse();
 					}
-					if (vertexes4 != null)
+					if (rejoinedVertexes != null)
 					{
-						Widths = FixedWidths(vertexes4);
-						VertexList = vertexes4;
+						Widths = FixedWidths(rejoinedVertexes);
+						VertexList = rejoinedVertexes;
 						Flag = VdConstPlineFlag.PlFlagOPEN;
 						Update();
 					}
 					else
 					{
-						DoubleArray doubleArray = FixedWidths(vertexes2);
-						DoubleArray doubleArray2 = FixedWidths(vertexes3);
-						VertexList = vertexes2;
-						Widths = doubleArray;
+						DoubleArray headWidths = FixedWidths(headVertexes);
+						DoubleArray tailWidths = FixedWidths(tailVertexes);
+						VertexList = headVertexes;
+						Widths = headWidths;
 						Flag = VdConstPlineFlag.PlFlagOPEN;
 						Update();
-						vdEntities vdEntities2 = Owner as vdEntities;
-						vdPolyline vdPolyline3 = new vdPolyline();
-						vdPolyline3.SetUnRegisterDocument(Document);
-						vdPolyline3.MatchProperties(this, null);
-						vdPolyline3.VertexList = vertexes3;
-						vdPolyline3.Widths = doubleArray2;
-						newEntity = vdPolyline3;
-						if (Globals.AreEqual(vdPolyline3.Length(), 0.0, Globals.DefaultLinearEquality))
+						vdEntities ownerEntities = Owner as vdEntities;
+						vdPolyline tailPoly = new vdPolyline();
+						tailPoly.SetUnRegisterDocument(Document);
+						tailPoly.MatchProperties(this, null);
+						tailPoly.VertexList = tailVertexes;
+						tailPoly.Widths = tailWidths;
+						newEntity = tailPoly;
+						if (Globals.AreEqual(tailPoly.Length(), 0.0, Globals.DefaultLinearEquality))
 						{
 							newEntity = null;
 						}
-						if (vdEntities2 != null && newEntity != null)
+						if (ownerEntities != null && newEntity != null)
 						{
-							vdEntities2.AddItem(newEntity);
+							ownerEntities.AddItem(newEntity);
 						}
 					}
 					if (Globals.AreEqual(Length(), 0.0, Globals.DefaultLinearEquality))
@@ -3169,9 +3169,9 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return false;
 			}
-			vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
-			newEntities.AddItem(vdPolyline2.getSubPoly(getStartPoint(), point));
-			newEntities.AddItem(vdPolyline2.getSubPoly(getParamAtPoint(point), Length()));
+			vdPolyline splitSource = (vdPolyline)Clone(Document);
+			newEntities.AddItem(splitSource.getSubPoly(getStartPoint(), point));
+			newEntities.AddItem(splitSource.getSubPoly(getParamAtPoint(point), Length()));
 			return newEntities.Count > 0;
 		}
 
@@ -3191,106 +3191,106 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return null;
 			}
-			DoubleArray doubleArray = new DoubleArray();
-			gPoints gPoints2 = new gPoints();
+			DoubleArray pointParams = new DoubleArray();
+			gPoints splitPoints = new gPoints();
 			foreach (gPoint pt in pts)
 			{
 				gPoint closestPointTo = getClosestPointTo(pt);
 				if (!(closestPointTo == null))
 				{
-					gPoints2.Add(closestPointTo);
-					doubleArray.Add(getParamAtPoint(closestPointTo));
+					splitPoints.Add(closestPointTo);
+					pointParams.Add(getParamAtPoint(closestPointTo));
 				}
 			}
-			double num = 0.0;
-			double num2 = 0.0;
-			for (int i = 0; i < gPoints2.Count; i++)
+			double iParam = 0.0;
+			double jParam = 0.0;
+			for (int i = 0; i < splitPoints.Count; i++)
 			{
-				num = doubleArray[i];
-				for (int j = i + 1; j < gPoints2.Count; j++)
+				iParam = pointParams[i];
+				for (int j = i + 1; j < splitPoints.Count; j++)
 				{
-					num2 = doubleArray[j];
-					if (num > num2)
+					jParam = pointParams[j];
+					if (iParam > jParam)
 					{
-						gPoint gPoint2 = gPoints2[i];
-						gPoints2[i] = gPoints2[j];
-						gPoints2[j] = gPoint2;
-						double num5 = doubleArray[i];
-						doubleArray[i] = doubleArray[j];
-						doubleArray[j] = num5;
-						num = num2;
+						gPoint swapSplitPoint = splitPoints[i];
+						splitPoints[i] = splitPoints[j];
+						splitPoints[j] = swapSplitPoint;
+						double swapParamValue = pointParams[i];
+						pointParams[i] = pointParams[j];
+						pointParams[j] = swapParamValue;
+						iParam = jParam;
 					}
 				}
 			}
-			gPoints gPoints3 = new gPoints();
-			DoubleArray doubleArray2 = new DoubleArray();
-			int num6 = 0;
-			gPoints3.Add(gPoints2[0]);
-			doubleArray2.Add(doubleArray[0]);
-			for (int i = 1; i < doubleArray.Count; i++)
+			gPoints distinctPoints = new gPoints();
+			DoubleArray distinctParams = new DoubleArray();
+			int lastDistinct = 0;
+			distinctPoints.Add(splitPoints[0]);
+			distinctParams.Add(pointParams[0]);
+			for (int i = 1; i < pointParams.Count; i++)
 			{
-				if (Globals.AreEqual(doubleArray2[num6], doubleArray[i], Globals.DefaultPointEquality))
+				if (Globals.AreEqual(distinctParams[lastDistinct], pointParams[i], Globals.DefaultPointEquality))
 				{
 					continue;
 				}
-				gPoints3.Add(gPoints2[i]);
-				doubleArray2.Add(doubleArray[i]);
-				num6++;
+				distinctPoints.Add(splitPoints[i]);
+				distinctParams.Add(pointParams[i]);
+				lastDistinct++;
 			}
-			if (gPoints3.Count < 1)
+			if (distinctPoints.Count < 1)
 			{
 				return null;
 			}
-			vdPolyline vdPolyline2 = (vdPolyline)Clone(null);
-			if (vdPolyline2.Flag == VdConstPlineFlag.PlFlagCLOSE)
+			vdPolyline splitPoly = (vdPolyline)Clone(null);
+			if (splitPoly.Flag == VdConstPlineFlag.PlFlagCLOSE)
 			{
-				vdPolyline2.VertexList.makeClosed();
+				splitPoly.VertexList.makeClosed();
 			}
-			vdPolyline2.Flag = VdConstPlineFlag.PlFlagOPEN;
-			vdPolyline2.VertexList.RemoveEqualPoints();
-			for (int i = 0; i < doubleArray2.Count; i++)
+			splitPoly.Flag = VdConstPlineFlag.PlFlagOPEN;
+			splitPoly.VertexList.RemoveEqualPoints();
+			for (int i = 0; i < distinctParams.Count; i++)
 			{
-				vdPolyline2.InsertPointAtParam(doubleArray2[i]);
+				splitPoly.InsertPointAtParam(distinctParams[i]);
 			}
-			Int32Array int32Array = new Int32Array();
-			int32Array.Add((object)0);
-			for (int i = 0; i < doubleArray2.Count; i++)
+			Int32Array breakIndexes = new Int32Array();
+			breakIndexes.Add((object)0);
+			for (int i = 0; i < distinctParams.Count; i++)
 			{
-				int num10 = vdPolyline2.SegmentIndexFromParam(doubleArray2[i]);
-				if (num10 >= 0)
+				int breakSegIndex = splitPoly.SegmentIndexFromParam(distinctParams[i]);
+				if (breakSegIndex >= 0)
 				{
-					int32Array.Add((object)num10);
+					breakIndexes.Add((object)breakSegIndex);
 				}
 			}
-			int32Array.Add((object)(vdPolyline2.VertexList.Count - 1));
-			if (int32Array.Count < 3)
+			breakIndexes.Add((object)(splitPoly.VertexList.Count - 1));
+			if (breakIndexes.Count < 3)
 			{
 				return null;
 			}
-			vdArray<Vertexes> vdArray2 = new vdArray<Vertexes>();
-			for (int i = 0; i < int32Array.Count - 1; i++)
+			vdArray<Vertexes> splitPieces = new vdArray<Vertexes>();
+			for (int i = 0; i < breakIndexes.Count - 1; i++)
 			{
-				if (int32Array[i] == int32Array[i + 1])
+				if (breakIndexes[i] == breakIndexes[i + 1])
 				{
 					continue;
 				}
-				Vertexes vertexes = new Vertexes();
-				for (int j = int32Array[i]; j <= int32Array[i + 1]; j++)
+				Vertexes pieceVertexes = new Vertexes();
+				for (int j = breakIndexes[i]; j <= breakIndexes[i + 1]; j++)
 				{
-					vertexes.Add(new Vertex(vdPolyline2.VertexList[j]));
+					pieceVertexes.Add(new Vertex(splitPoly.VertexList[j]));
 				}
-				vdArray2.AddItem(vertexes);
+				splitPieces.AddItem(pieceVertexes);
 			}
-			if (vdArray2.Count < 2)
+			if (splitPieces.Count < 2)
 			{
 				return null;
 			}
-			if (vdPolyline2.VertexList.IsClosed())
+			if (splitPoly.VertexList.IsClosed())
 			{
-				vdArray2[0] = Vertexes.Join(vdArray2[0], vdArray2[vdArray2.Count - 1]);
-				vdArray2.RemoveLast();
+				splitPieces[0] = Vertexes.Join(splitPieces[0], splitPieces[splitPieces.Count - 1]);
+				splitPieces.RemoveLast();
 			}
-			return vdArray2;
+			return splitPieces;
 		}
 
 		public override bool Break(gPoint p1, gPoint p2, out vdFigure newEntity)
@@ -3304,18 +3304,18 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return false;
 			}
-			gPoint closestPointTo = getClosestPointTo(p1);
-			gPoint closestPointTo2 = getClosestPointTo(p2);
-			if (closestPointTo == null || closestPointTo2 == null)
+			gPoint nearP1 = getClosestPointTo(p1);
+			gPoint nearP2 = getClosestPointTo(p2);
+			if (nearP1 == null || nearP2 == null)
 			{
 				return false;
 			}
-			double num;
-			double num2;
+			double breakParam1;
+			double breakParam2;
 			try
 			{
-				num = getParamAtPoint(closestPointTo);
-				num2 = getParamAtPoint(closestPointTo2);
+				breakParam1 = getParamAtPoint(nearP1);
+				breakParam2 = getParamAtPoint(nearP2);
 				getStartParam();
 				getEndParam();
 			}
@@ -3323,13 +3323,13 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return false;
 			}
-			if (num > num2)
+			if (breakParam1 > breakParam2)
 			{
-				double num3 = num;
-				num = num2;
-				num2 = num3;
+				double swapBreakParam = breakParam1;
+				breakParam1 = breakParam2;
+				breakParam2 = swapBreakParam;
 			}
-			return BreakInternal(num, num2, out newEntity);
+			return BreakInternal(breakParam1, breakParam2, out newEntity);
 		}
 
 		internal int GetNumOfSubEntities(bool removeZeroLengthCurves)
@@ -3339,16 +3339,16 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return mEntities.Count;
 			}
-			int num = 0;
+			int subCount = 0;
 			foreach (object mEntity in mEntities)
 			{
-				vdCurve vdCurve2 = ((vdFigure)mEntity) as vdCurve;
-				if (vdCurve2 != null && !Globals.AreEqualLength(vdCurve2.Length(), 0.0))
+				vdCurve subCurve = ((vdFigure)mEntity) as vdCurve;
+				if (subCurve != null && !Globals.AreEqualLength(subCurve.Length(), 0.0))
 				{
-					num++;
+					subCount++;
 				}
 			}
-			return num;
+			return subCount;
 		}
 
 		/// <summary>
@@ -3371,50 +3371,50 @@ namespace MiviTro.Professional.vdFigures
 				return;
 			}
 			base.MatchProperties(_from, thisdocument);
-			IvdHatchFigure vdHatchFigure = _from as IvdHatchFigure;
-			if (vdHatchFigure != null)
+			IvdHatchFigure hatchFigure = _from as IvdHatchFigure;
+			if (hatchFigure != null)
 			{
-				HatchProperties = vdHatchFigure.HatchProperties;
+				HatchProperties = hatchFigure.HatchProperties;
 			}
-			vdPolyline vdPolyline2 = _from as vdPolyline;
-			if (vdPolyline2 != null)
+			vdPolyline fromPolyline = _from as vdPolyline;
+			if (fromPolyline != null)
 			{
-				VertexList = vdPolyline2.VertexList;
-				if (vdPolyline2.mWeights != null)
+				VertexList = fromPolyline.VertexList;
+				if (fromPolyline.mWeights != null)
 				{
-					Weights = vdPolyline2.Weights;
+					Weights = fromPolyline.Weights;
 				}
 				else
 				{
 					Weights = null;
 				}
-				if (vdPolyline2.mKnots != null)
+				if (fromPolyline.mKnots != null)
 				{
-					Knots = vdPolyline2.Knots;
+					Knots = fromPolyline.Knots;
 				}
 				else
 				{
 					Knots = null;
 				}
-				if (vdPolyline2.mWidths != null)
+				if (fromPolyline.mWidths != null)
 				{
-					Widths = vdPolyline2.Widths;
+					Widths = fromPolyline.Widths;
 				}
 				else
 				{
 					Widths = null;
 				}
-				SPlineFlag = vdPolyline2.SPlineFlag;
-				Flag = vdPolyline2.Flag;
-				StartTangent = vdPolyline2.StartTangent;
-				EndTangent = vdPolyline2.EndTangent;
+				SPlineFlag = fromPolyline.SPlineFlag;
+				Flag = fromPolyline.Flag;
+				StartTangent = fromPolyline.StartTangent;
+				EndTangent = fromPolyline.EndTangent;
 				mSamplePoints = new gPoints();
-				mSamplePoints.AddRange(vdPolyline2.mSamplePoints);
+				mSamplePoints.AddRange(fromPolyline.mSamplePoints);
 				if (mSamplePoints.Count == 0)
 				{
 					mSamplePoints = null;
 				}
-				PLineDrawFlag = vdPolyline2.PLineDrawFlag;
+				PLineDrawFlag = fromPolyline.PLineDrawFlag;
 			}
 		}
 
