@@ -3445,52 +3445,52 @@ namespace MiviTro.Professional.vdFigures
 			}
 			else
 			{
-				vdArc vdArc2 = null;
-				Vertexes vertexes = VertexList.Clone() as Vertexes;
-				bool flag = false;
+				vdArc adjacentArc = null;
+				Vertexes movedVertexes = VertexList.Clone() as Vertexes;
+				bool midGripInGroup = false;
 				foreach (int index in Indexes)
 				{
 					if (index < VertexList.Count)
 					{
-						vertexes[index].x += dx;
-						vertexes[index].y += dy;
-						vertexes[index].z += dz;
+						movedVertexes[index].x += dx;
+						movedVertexes[index].y += dy;
+						movedVertexes[index].z += dz;
 					}
 					else if (Indexes.Count > 1)
 					{
-						flag = true;
+						midGripInGroup = true;
 					}
 				}
 				Update();
-				bool flag2 = false;
+				bool reshapeArc = false;
 				foreach (int index2 in Indexes)
 				{
-					mEntities = InternalExplode(exlodeHatch: false, vertexes);
+					mEntities = InternalExplode(exlodeHatch: false, movedVertexes);
 					if (index2 < VertexList.Count)
 					{
 						if (mEntities != null && SPlineFlag == VdConstSplineFlag.SFlagSTANDARD)
 						{
 							if (index2 < mEntities.Count)
 							{
-								vdArc2 = (mEntities[index2] as vdArc);
+								adjacentArc = (mEntities[index2] as vdArc);
 							}
-							flag2 = (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == mEntities.Count - 1 && !Indexes.Contains(0));
-							if (vdArc2 != null && flag2)
+							reshapeArc = (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == mEntities.Count - 1 && !Indexes.Contains(0));
+							if (adjacentArc != null && reshapeArc)
 							{
-								gPoint pointAtDist = vdArc2.getPointAtDist(vdArc2.Length() / 2.0);
-								gPoint pt2 = new gPoint(vertexes[index2]);
+								gPoint pointAtDist = adjacentArc.getPointAtDist(adjacentArc.Length() / 2.0);
+								gPoint pt2 = new gPoint(movedVertexes[index2]);
 								gPoint pt3;
 								if (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == mEntities.Count - 1)
 								{
-									pt3 = new gPoint(vertexes[0]);
+									pt3 = new gPoint(movedVertexes[0]);
 								}
 								else if (index2 < VertexList.Count - 1)
 								{
-									pt3 = new gPoint(vertexes[index2 + 1]);
+									pt3 = new gPoint(movedVertexes[index2 + 1]);
 								}
 								else
 								{
-									pt3 = new gPoint(vertexes[index2]);
+									pt3 = new gPoint(movedVertexes[index2]);
 								}
 								gPoint Center2 = null;
 								double Radius2 = 0.0;
@@ -3505,31 +3505,31 @@ namespace MiviTro.Professional.vdFigures
 								{
 									bulge2 *= -1.0;
 								}
-								vertexes[index2].Bulge = bulge2;
+								movedVertexes[index2].Bulge = bulge2;
 							}
-							vdArc2 = null;
+							adjacentArc = null;
 							if (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == 0)
 							{
-								vdArc2 = (mEntities[mEntities.Count - 1] as vdArc);
+								adjacentArc = (mEntities[mEntities.Count - 1] as vdArc);
 							}
 							else if (index2 > 0 && index2 < mEntities.Count)
 							{
-								vdArc2 = (mEntities[index2 - 1] as vdArc);
+								adjacentArc = (mEntities[index2 - 1] as vdArc);
 							}
-							flag2 = (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == 0 && !Indexes.Contains(VertexList.Count - 1));
-							if (vdArc2 != null && flag2)
+							reshapeArc = (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == 0 && !Indexes.Contains(VertexList.Count - 1));
+							if (adjacentArc != null && reshapeArc)
 							{
-								gPoint pointAtDist2 = vdArc2.getPointAtDist(vdArc2.Length() / 2.0);
+								gPoint pointAtDist2 = adjacentArc.getPointAtDist(adjacentArc.Length() / 2.0);
 								gPoint pt4;
 								if (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == 0)
 								{
-									pt4 = new gPoint(vertexes[VertexList.Count - 1]);
+									pt4 = new gPoint(movedVertexes[VertexList.Count - 1]);
 								}
 								else
 								{
-									pt4 = new gPoint(vertexes[index2 - 1]);
+									pt4 = new gPoint(movedVertexes[index2 - 1]);
 								}
-								gPoint pt5 = new gPoint(vertexes[index2]);
+								gPoint pt5 = new gPoint(movedVertexes[index2]);
 								gPoint Center3 = null;
 								double Radius3 = 0.0;
 								double StartAngle3 = 0.0;
@@ -3549,48 +3549,48 @@ namespace MiviTro.Professional.vdFigures
 								}
 								if (Flag == VdConstPlineFlag.PlFlagCLOSE && index2 == 0)
 								{
-									vertexes[VertexList.Count - 1].Bulge = bulge3;
+									movedVertexes[VertexList.Count - 1].Bulge = bulge3;
 								}
 								else
 								{
-									vertexes[index2 - 1].Bulge = bulge3;
+									movedVertexes[index2 - 1].Bulge = bulge3;
 								}
 							}
 						}
 					}
-					else if (!flag)
+					else if (!midGripInGroup)
 					{
 						if (mEntities == null)
 						{
-							mEntities = InternalExplode(exlodeHatch: false, vertexes);
+							mEntities = InternalExplode(exlodeHatch: false, movedVertexes);
 						}
 						gripPoints = GetGripPoints();
-						int index3 = -1;
+						int gripSegIndex = -1;
 						gPoint pt = new gPoint(gripPoints[index2]);
 						pt.x += dx;
 						pt.y += dy;
 						pt.z += dz;
 						if (index2 < gripPoints.Count)
 						{
-							index3 = SegmentIndexFromPoint(gripPoints[index2], 1E-06);
+							gripSegIndex = SegmentIndexFromPoint(gripPoints[index2], 1E-06);
 						}
-						if (index3 == -1)
+						if (gripSegIndex == -1)
 						{
 							continue;
 						}
-						vdArc2 = (mEntities[index3] as vdArc);
-						if (vdArc2 != null)
+						adjacentArc = (mEntities[gripSegIndex] as vdArc);
+						if (adjacentArc != null)
 						{
 							gPoint Center = null;
 							double Radius = 0.0;
 							double StartAngle = 0.0;
 							double EndAngle = 0.0;
 							double bulge = 0.0;
-							if (Globals.ArcFrom3Points(vdArc2.getStartPoint(), vdArc2.getEndPoint(), pt, out Center, out Radius, out StartAngle, out EndAngle))
+							if (Globals.ArcFrom3Points(adjacentArc.getStartPoint(), adjacentArc.getEndPoint(), pt, out Center, out Radius, out StartAngle, out EndAngle))
 							{
 								bulge = Globals.Arc2Bulge(Center, Radius, StartAngle, EndAngle);
 							}
-							if (!((gPoint)vertexes[index3]).AreEqual(Center.Polar(StartAngle, Radius), Globals.DefaultPointEquality))
+							if (!((gPoint)movedVertexes[gripSegIndex]).AreEqual(Center.Polar(StartAngle, Radius), Globals.DefaultPointEquality))
 							{
 								bulge *= -1.0;
 							}
@@ -3598,22 +3598,22 @@ namespace MiviTro.Professional.vdFigures
 							{
 								bulge = 0.0;
 							}
-							vertexes[index3].Bulge = bulge;
+							movedVertexes[gripSegIndex].Bulge = bulge;
 							continue;
 						}
-						Int32Array int32Array = new Int32Array();
-						int32Array.AddItem(index3);
-						int num = index3 + 1;
-						if (num >= VertexList.Count)
+						Int32Array segEndIndexes = new Int32Array();
+						segEndIndexes.AddItem(gripSegIndex);
+						int segEndIndex = gripSegIndex + 1;
+						if (segEndIndex >= VertexList.Count)
 						{
-							num = 0;
+							segEndIndex = 0;
 						}
-						int32Array.AddItem(num);
-						MoveGripPointsAt(int32Array, dx, dy, dz);
+						segEndIndexes.AddItem(segEndIndex);
+						MoveGripPointsAt(segEndIndexes, dx, dy, dz);
 						return;
 					}
 				}
-				VertexList = vertexes;
+				VertexList = movedVertexes;
 			}
 			Update();
 		}
@@ -3624,16 +3624,16 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		internal override int GetValidGripPointsItems()
 		{
-			int num = VertexList.Count;
+			int gripCount = VertexList.Count;
 			if (SPlineFlag != 0)
 			{
-				return num;
+				return gripCount;
 			}
-			bool flag = Is2D();
-			bool flag2 = HasBulges();
-			if (!flag && flag2)
+			bool planarPoly = Is2D();
+			bool hasArcs = HasBulges();
+			if (!planarPoly && hasArcs)
 			{
-				return num;
+				return gripCount;
 			}
 			for (int i = 0; i < VertexList.Count; i++)
 			{
@@ -3651,24 +3651,24 @@ namespace MiviTro.Professional.vdFigures
 				{
 					vertex2 = new Vertex(VertexList[i + 1]);
 				}
-				bool flag3 = false;
-				if (flag && !Globals.AreEqual(vertex.Bulge, 0.0, Globals.DefaultBulgeEquality) && !Globals.AreEqual(vertex.Distance2D(vertex2), 0.0, Globals.DefaultBulgeEquality))
+				bool arcSegment = false;
+				if (planarPoly && !Globals.AreEqual(vertex.Bulge, 0.0, Globals.DefaultBulgeEquality) && !Globals.AreEqual(vertex.Distance2D(vertex2), 0.0, Globals.DefaultBulgeEquality))
 				{
-					flag3 = true;
+					arcSegment = true;
 				}
-				if (!flag3)
+				if (!arcSegment)
 				{
 					if (Document != null && Document.GlobalRenderProperties != null && Document.GlobalRenderProperties.EnableMiddleGripForPolylines)
 					{
-						num++;
+						gripCount++;
 					}
 				}
 				else
 				{
-					num++;
+					gripCount++;
 				}
 			}
-			return num;
+			return gripCount;
 		}
 
 		public override gPoints GetGripPoints()
@@ -3690,14 +3690,14 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return mGipPoints;
 			}
-			bool flag = Is2D();
-			bool flag2 = HasBulges();
-			if (!flag && flag2)
+			bool planarOutline = Is2D();
+			bool anyBulges = HasBulges();
+			if (!planarOutline && anyBulges)
 			{
 				return mGipPoints;
 			}
 			Matrix invertion = ECSMatrix.GetInvertion();
-			gPoint pt = new gPoint();
+			gPoint arcCenterPt = new gPoint();
 			double Radius = 0.0;
 			double StartAngle = 0.0;
 			double EndAngle = 0.0;
@@ -3719,12 +3719,12 @@ namespace MiviTro.Professional.vdFigures
 				}
 				vertex = invertion.Transform(vertex);
 				vertex2 = invertion.Transform(vertex2);
-				bool flag3 = false;
-				if (flag)
+				bool arcMidGrip = false;
+				if (planarOutline)
 				{
-					flag3 = Globals.Bulge2Arc(vertex, vertex2, out pt, out Radius, out StartAngle, out EndAngle);
+					arcMidGrip = Globals.Bulge2Arc(vertex, vertex2, out arcCenterPt, out Radius, out StartAngle, out EndAngle);
 				}
-				if (!flag3)
+				if (!arcMidGrip)
 				{
 					if (Document != null && Document.GlobalRenderProperties != null && Document.GlobalRenderProperties.EnableMiddleGripForPolylines)
 					{
@@ -3733,7 +3733,7 @@ namespace MiviTro.Professional.vdFigures
 				}
 				else
 				{
-					mGipPoints.Add(ECSMatrix.Transform(gPoint.Polar(pt, StartAngle + Globals.FixAngle(EndAngle - StartAngle) / 2.0, Radius)));
+					mGipPoints.Add(ECSMatrix.Transform(gPoint.Polar(arcCenterPt, StartAngle + Globals.FixAngle(EndAngle - StartAngle) / 2.0, Radius)));
 				}
 			}
 			return mGipPoints;
@@ -3783,10 +3783,10 @@ namespace MiviTro.Professional.vdFigures
 		public override void InternalSetOwner(vdBaseObject owner)
 		{
 			base.InternalSetOwner(owner);
-			vdBaseObject owner2 = (owner != null) ? this : null;
+			vdBaseObject hatchOwner = (owner != null) ? this : null;
 			if (mHatchProperties != null)
 			{
-				mHatchProperties.InternalSetOwner(owner2);
+				mHatchProperties.InternalSetOwner(hatchOwner);
 			}
 		}
 
@@ -3802,30 +3802,30 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		internal gPoints GetBulgeSamplePoints(int curveResolution, double pixelSize)
 		{
-			int spliCtRes = curveResolution;
-			double pizelSize = pixelSize;
+			int arcResolution = curveResolution;
+			double arcPixelSize = pixelSize;
 			if (curveResolution == 0 || pixelSize == 0.0)
 			{
-				spliCtRes = 500;
-				pizelSize = 1.0;
+				arcResolution = 500;
+				arcPixelSize = 1.0;
 				if (Document != null)
 				{
-					spliCtRes = Document.ActiveLayOut.CurveResolution;
-					pizelSize = Document.ActivePureDrawEntities.CurveResPixelSize;
+					arcResolution = Document.ActiveLayOut.CurveResolution;
+					arcPixelSize = Document.ActivePureDrawEntities.CurveResPixelSize;
 				}
 			}
 			Matrix invertion = ECSMatrix.GetInvertion();
-			gPoints gPoints2 = new gPoints();
-			gPoint pointOnCurve = new gPoint();
+			gPoints bulgeSamples = new gPoints();
+			gPoint bulgeCenter = new gPoint();
 			double Radius = 0.0;
 			double StartAngle = 0.0;
 			double EndAngle = 0.0;
 			Matrix matrix = new Matrix();
-			gPoints2 = new gPoints();
-			gPoints2.SegmentPoints = new Int32Array();
+			bulgeSamples = new gPoints();
+			bulgeSamples.SegmentPoints = new Int32Array();
 			Vertex vertex = null;
 			Vertex vertex2 = null;
-			int item = VertexList.Count - 1;
+			int lastVertexIndex = VertexList.Count - 1;
 			for (int i = 0; i < VertexList.Count; i++)
 			{
 				vertex = invertion.Transform(VertexList[i]);
@@ -3836,50 +3836,50 @@ namespace MiviTro.Professional.vdFigures
 						break;
 					}
 					vertex2 = invertion.Transform(VertexList[0]);
-					item = 0;
+					lastVertexIndex = 0;
 				}
 				else
 				{
 					vertex2 = invertion.Transform(VertexList[i + 1]);
-					item = i + 1;
+					lastVertexIndex = i + 1;
 				}
-				if (!grBulgePline.bulge2Arc(vertex, vertex2, ref pointOnCurve, ref Radius, ref StartAngle, ref EndAngle))
+				if (!grBulgePline.bulge2Arc(vertex, vertex2, ref bulgeCenter, ref Radius, ref StartAngle, ref EndAngle))
 				{
-					gPoints2.SegmentPoints.AddItem(i);
-					gPoints2.Add(new gPoint(vertex));
+					bulgeSamples.SegmentPoints.AddItem(i);
+					bulgeSamples.Add(new gPoint(vertex));
 					continue;
 				}
-				int num;
+				int arcSegments;
 				if (pixelSize == 0.0 && curveResolution > 0)
 				{
-					num = curveResolution;
+					arcSegments = curveResolution;
 				}
 				else
 				{
-					num = Globals.getArcNumSegments(spliCtRes, pizelSize, Radius, EndAngle - StartAngle);
+					arcSegments = Globals.getArcNumSegments(arcResolution, arcPixelSize, Radius, EndAngle - StartAngle);
 				}
-				gPoints gPoints3 = Globals.GetArcSamplePoints(num, Radius, StartAngle, EndAngle);
-				gPoints3.Add(gPoint.Polar(new gPoint(), EndAngle, Radius));
+				gPoints arcPoints = Globals.GetArcSamplePoints(arcSegments, Radius, StartAngle, EndAngle);
+				arcPoints.Add(gPoint.Polar(new gPoint(), EndAngle, Radius));
 				// Negative bulges run clockwise, so the counter-clockwise samples are reversed to
 				// follow the vertex order.
 				if (VertexList[i].Bulge < 0.0)
 				{
-					gPoints3.Reverse();
+					arcPoints.Reverse();
 				}
 				matrix.IdentityMatrix();
-				matrix.TranslateMatrix(pointOnCurve.x, pointOnCurve.y, pointOnCurve.z);
-				for (int j = 0; j < gPoints3.Count - 1; j++)
+				matrix.TranslateMatrix(bulgeCenter.x, bulgeCenter.y, bulgeCenter.z);
+				for (int j = 0; j < arcPoints.Count - 1; j++)
 				{
-					gPoints2.SegmentPoints.AddItem(i);
-					gPoints2.Add(matrix.Transform(gPoints3[j]));
+					bulgeSamples.SegmentPoints.AddItem(i);
+					bulgeSamples.Add(matrix.Transform(arcPoints[j]));
 				}
 			}
 			if (vertex2 != null)
 			{
-				gPoints2.SegmentPoints.AddItem(item);
-				gPoints2.Add(new gPoint(vertex2));
+				bulgeSamples.SegmentPoints.AddItem(lastVertexIndex);
+				bulgeSamples.Add(new gPoint(vertex2));
 			}
-			return gPoints2;
+			return bulgeSamples;
 		}
 
 		internal gPoints GetSamplePoints(int curveResolution, double pixelSize, Vertexes verts)
@@ -3890,30 +3890,30 @@ namespace MiviTro.Professional.vdFigures
 			}
 			Matrix matrix = new Matrix(ECSMatrix);
 			matrix.Invert();
-			grSPline grSPline2 = new grSPline();
-			grSPline2._Vertexes.AddRange(VertexList);
-			grSPline2.mWeights = mWeights;
-			grSPline2.mKnots = mKnots;
+			grSPline splineCurve = new grSPline();
+			splineCurve._Vertexes.AddRange(VertexList);
+			splineCurve.mWeights = mWeights;
+			splineCurve.mKnots = mKnots;
 			if ((object)StartTangent != (object)null)
 			{
-				grSPline2.startTangent = new Vector(StartTangent);
+				splineCurve.startTangent = new Vector(StartTangent);
 			}
 			if ((object)EndTangent != (object)null)
 			{
-				grSPline2.endTangent = new Vector(EndTangent);
+				splineCurve.endTangent = new Vector(EndTangent);
 			}
-			matrix.Transform(grSPline2._Vertexes);
-			if ((object)grSPline2.startTangent != (object)null)
+			matrix.Transform(splineCurve._Vertexes);
+			if ((object)splineCurve.startTangent != (object)null)
 			{
-				matrix.TransformVector(grSPline2.startTangent, false);
+				matrix.TransformVector(splineCurve.startTangent, false);
 			}
-			if ((object)grSPline2.endTangent != (object)null)
+			if ((object)splineCurve.endTangent != (object)null)
 			{
-				matrix.TransformVector(grSPline2.endTangent, false);
+				matrix.TransformVector(splineCurve.endTangent, false);
 			}
-			grSPline2._isclosed = (Flag == VdConstPlineFlag.PlFlagCLOSE);
-			grSPline2.mSplineFlag = (grSPline.SplineFlag)SPlineFlag;
-			gPoints gPoints2 = new gPoints();
+			splineCurve._isclosed = (Flag == VdConstPlineFlag.PlFlagCLOSE);
+			splineCurve.mSplineFlag = (grSPline.SplineFlag)SPlineFlag;
+			gPoints splineSamples = new gPoints();
 			if (!(pixelSize == 0.0 && curveResolution > 0))
 			{
 				curveResolution = 500;
@@ -3924,9 +3924,9 @@ namespace MiviTro.Professional.vdFigures
 					pixelSize = Document.ActivePureDrawEntities.CurveResPixelSize;
 				}
 			}
-			gPoints2.AddRange(grSPline2.GetSamplePoints(curveResolution, pixelSize));
-			gPoints2.RemoveEqualPoints();
-			return gPoints2;
+			splineSamples.AddRange(splineCurve.GetSamplePoints(curveResolution, pixelSize));
+			splineSamples.RemoveEqualPoints();
+			return splineSamples;
 		}
 
 		public override gPoints GetSamplePoints(int curveResolution = 0, double pixelSize = 0.0)
@@ -3987,12 +3987,12 @@ namespace MiviTro.Professional.vdFigures
 			}
 			Region region = new Region(GetSamplePointsThis(128, 0.0));
 			Matrix invertion = ECSMatrix.GetInvertion();
-			gPoint gPoint2 = region.getClosestPointTo(invertion.Transform(givenPoint), true);
-			if (gPoint2 != null)
+			gPoint closestOnRegion = region.getClosestPointTo(invertion.Transform(givenPoint), true);
+			if (closestOnRegion != null)
 			{
-				gPoint2 = ECSMatrix.Transform(gPoint2);
+				closestOnRegion = ECSMatrix.Transform(closestOnRegion);
 			}
-			return gPoint2;
+			return closestOnRegion;
 		}
 
 		public override bool getOsnapPoints(Matrix object2viewcs, OsnapMode mode, gPoint pickPoi, gPoint LastPoi, int SegCount, OsnapPoints osnaps)
