@@ -4016,13 +4016,13 @@ namespace MiviTro.Professional.vdFigures
 				{
 					return false;
 				}
-				int num = 128;
-				gPoints gPoints2 = GetSamplePoints(num, 0.0);
-				ECSMatrix.Transform(gPoints2);
-				gPoint gPoint2 = gPoints2.Centroid();
-				if (gPoint2 != null)
+				int centroidResolution = 128;
+				gPoints outlinePoints = GetSamplePoints(centroidResolution, 0.0);
+				ECSMatrix.Transform(outlinePoints);
+				gPoint centroid = outlinePoints.Centroid();
+				if (centroid != null)
 				{
-					osnaps.AddItem(new OsnapPoint(gPoint2, mode, object2viewcs, ECSMatrix, OsnapPoint.PointCoordSystem.World, this, osnaps.RenderingObject as IvdRenderViewProperties));
+					osnaps.AddItem(new OsnapPoint(centroid, mode, object2viewcs, ECSMatrix, OsnapPoint.PointCoordSystem.World, this, osnaps.RenderingObject as IvdRenderViewProperties));
 				}
 				return osnaps.Count != count;
 			}
@@ -4041,8 +4041,8 @@ namespace MiviTro.Professional.vdFigures
 					{
 						return osnaps.Count != count;
 					}
-					vdPolyline vdPolyline2 = new vdPolyline(null, new Vertexes(mSamplePoints));
-					return vdPolyline2.getOsnapPoints(object2viewcs, mode, pickPoi, LastPoi, SegCount, osnaps);
+					vdPolyline samplePoly = new vdPolyline(null, new Vertexes(mSamplePoints));
+					return samplePoly.getOsnapPoints(object2viewcs, mode, pickPoi, LastPoi, SegCount, osnaps);
 				}
 				return osnaps.Count != count;
 			}
@@ -4084,12 +4084,12 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return 0;
 			}
-			int num = VertexList.Count - 1;
+			int segCount = VertexList.Count - 1;
 			if (Flag == VdConstPlineFlag.PlFlagCLOSE)
 			{
-				num++;
+				segCount++;
 			}
-			return num;
+			return segCount;
 		}
 
 		public vdCurve GetSegmentAtPoint(gPoint pt)
@@ -4112,8 +4112,8 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return null;
 			}
-			bool flag = Is2D();
-			gPoint pointOnCurve = new gPoint();
+			bool planarSegs = Is2D();
+			gPoint segArcCenter = new gPoint();
 			double Radius = 0.0;
 			double StartAngle = 0.0;
 			double EndAngle = 0.0;
@@ -4134,16 +4134,16 @@ namespace MiviTro.Professional.vdFigures
 			}
 			vertex = invertion.Transform(vertex);
 			vertex2 = invertion.Transform(vertex2);
-			bool flag2 = false;
-			if (flag)
+			bool isBulgeArc = false;
+			if (planarSegs)
 			{
-				flag2 = Globals.Bulge2Arc(vertex, vertex2, out pointOnCurve, out Radius, out StartAngle, out EndAngle);
+				isBulgeArc = Globals.Bulge2Arc(vertex, vertex2, out segArcCenter, out Radius, out StartAngle, out EndAngle);
 			}
-			if (!flag2)
+			if (!isBulgeArc)
 			{
 				return new vdLine(vertex, vertex2);
 			}
-			return new vdArc(null, pointOnCurve, Radius, StartAngle, EndAngle);
+			return new vdArc(null, segArcCenter, Radius, StartAngle, EndAngle);
 		}
 
 		public vdCurve GetFigureAtSegmentIndex(int index)
@@ -4155,16 +4155,16 @@ namespace MiviTro.Professional.vdFigures
 			}
 			if (segmentAtIndex is vdLine)
 			{
-				vdLine vdLine2 = segmentAtIndex as vdLine;
-				vdLine2.MatchProperties(this, null);
-				vdLine2.StartPoint = ECSMatrix.Transform(vdLine2.StartPoint);
-				vdLine2.EndPoint = ECSMatrix.Transform(vdLine2.EndPoint);
-				return vdLine2;
+				vdLine segLine = segmentAtIndex as vdLine;
+				segLine.MatchProperties(this, null);
+				segLine.StartPoint = ECSMatrix.Transform(segLine.StartPoint);
+				segLine.EndPoint = ECSMatrix.Transform(segLine.EndPoint);
+				return segLine;
 			}
-			vdArc vdArc2 = segmentAtIndex as vdArc;
-			vdArc2.MatchProperties(this, null);
-			vdArc2.Center = ECSMatrix.Transform(vdArc2.Center);
-			return vdArc2;
+			vdArc segArcFigure = segmentAtIndex as vdArc;
+			segArcFigure.MatchProperties(this, null);
+			segArcFigure.Center = ECSMatrix.Transform(segArcFigure.Center);
+			return segArcFigure;
 		}
 
 		/// <summary>
@@ -4173,7 +4173,7 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		public override bool IntersectWith(vdFigure pEntity, VdConstInters intersectOption, gPoints intPoints)
 		{
-			bool flag = false;
+			bool anyIntersection = false;
 			if (pEntity == null)
 			{
 				return false;
@@ -4192,12 +4192,12 @@ namespace MiviTro.Professional.vdFigures
 				{
 					gPoints samplePointsThis = GetSamplePointsThis(128, 0.0);
 					gPoints samplePointsThis2 = ((vdPolyline)pEntity).GetSamplePointsThis(128, 0.0);
-					gPoints gPoints3 = Globals.IntersOnBoth2D(samplePointsThis, samplePointsThis2);
-					if (gPoints3.Count == 0)
+					gPoints splineIntersections = Globals.IntersOnBoth2D(samplePointsThis, samplePointsThis2);
+					if (splineIntersections.Count == 0)
 					{
 						return false;
 					}
-					intPoints.AddRange(gPoints3);
+					intPoints.AddRange(splineIntersections);
 					return true;
 				}
 			}
@@ -4208,9 +4208,9 @@ namespace MiviTro.Professional.vdFigures
 			}
 			foreach (object mEntity in mEntities)
 			{
-				flag = (((vdFigure)mEntity).IntersectWith(pEntity, intersectOption, intPoints) || flag);
+				anyIntersection = (((vdFigure)mEntity).IntersectWith(pEntity, intersectOption, intPoints) || anyIntersection);
 			}
-			return flag;
+			return anyIntersection;
 		}
 
 		public override vdEntities Explode()
@@ -4230,8 +4230,8 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		private vdEntities InternalExplode(bool exlodeHatch, Vertexes verts)
 		{
-			vdEntities vdEntities2 = new vdEntities();
-			vdEntities2.SetUnRegisterDocument(Document);
+			vdEntities explodedEntities = new vdEntities();
+			explodedEntities.SetUnRegisterDocument(Document);
 			if (Document != null)
 			{
 				Document.PushMatchXproperties(exlodeHatch ? Document.MatchXproperties : vdDocument.MatchXpropertiesFlag.None);
@@ -4241,26 +4241,26 @@ namespace MiviTro.Professional.vdFigures
 			{
 				if (SPlineFlag != 0)
 				{
-					gPoints gPoints2 = null;
-					gPoints2 = ((mSamplePoints == null) ? GetSamplePoints(128, 0.0, verts) : mSamplePoints);
-					vdPolyline vdPolyline2 = new vdPolyline();
-					vdPolyline2.MatchProperties(this, null);
-					vdPolyline2.SPlineFlag = VdConstSplineFlag.SFlagSTANDARD;
-					vdPolyline2.VertexList.RemoveAll();
-					foreach (gPoint item in gPoints2)
+					gPoints splinePts = null;
+					splinePts = ((mSamplePoints == null) ? GetSamplePoints(128, 0.0, verts) : mSamplePoints);
+					vdPolyline explodedPoly = new vdPolyline();
+					explodedPoly.MatchProperties(this, null);
+					explodedPoly.SPlineFlag = VdConstSplineFlag.SFlagSTANDARD;
+					explodedPoly.VertexList.RemoveAll();
+					foreach (gPoint item in splinePts)
 					{
-						vdPolyline2.VertexList.Add(new Vertex(ECSMatrix.Transform(item)));
+						explodedPoly.VertexList.Add(new Vertex(ECSMatrix.Transform(item)));
 					}
-					vdEntities2.AddItem(vdPolyline2);
+					explodedEntities.AddItem(explodedPoly);
 				}
 				else
 				{
-					double num = constantwidth();
-					if (exlodeHatch && HatchProperties == null && HasWidths() && num == 0.0)
+					double constWidth = constantwidth();
+					if (exlodeHatch && HatchProperties == null && HasWidths() && constWidth == 0.0)
 					{
 						Matrix invertion = ECSMatrix.GetInvertion();
-						Vertexes vertexes = new Vertexes(VertexList);
-						invertion.Transform(vertexes);
+						Vertexes ecsVerts = new Vertexes(VertexList);
+						invertion.Transform(ecsVerts);
 						double pixelSize = 0.0;
 						int curveResolution = 500;
 						if (Document != null)
@@ -4269,44 +4269,44 @@ namespace MiviTro.Professional.vdFigures
 							pixelSize = Document.ActivePureDrawEntities.CurveResPixelSize;
 						}
 						vdArray<int> offsetParams;
-						vdArray<gPoints> polyWidth = OffsetStatic.getPolyWidth(vertexes, Flag == VdConstPlineFlag.PlFlagCLOSE, PenWidth, Widths, curveResolution, pixelSize, out offsetParams);
-						vdPolyhatch vdPolyhatch2 = new vdPolyhatch();
-						vdPolyhatch2.MatchProperties(this, null);
-						vdPolyhatch2.PenWidth = 0.0;
-						vdPolyhatch2.LineWeight = VdConstLineWeight.LW_0;
-						vdPolyhatch2.Thickness = Thickness;
-						vdPolyhatch2.ExtrusionVector = ExtrusionVector;
-						vdPolyhatch2.HatchProperties = new vdHatchProperties(VdConstFill.VdFillModeSolid);
-						vdPolyhatch2.HatchProperties.FillBkColor = new vdColor(vdColor.ColorType.ByBlock);
-						vdPolyhatch2.HatchProperties.DrawBoundary = true;
-						for (int num2 = 0; num2 < polyWidth.Count; num2++)
+						vdArray<gPoints> polyWidth = OffsetStatic.getPolyWidth(ecsVerts, Flag == VdConstPlineFlag.PlFlagCLOSE, PenWidth, Widths, curveResolution, pixelSize, out offsetParams);
+						vdPolyhatch widthHatch = new vdPolyhatch();
+						widthHatch.MatchProperties(this, null);
+						widthHatch.PenWidth = 0.0;
+						widthHatch.LineWeight = VdConstLineWeight.LW_0;
+						widthHatch.Thickness = Thickness;
+						widthHatch.ExtrusionVector = ExtrusionVector;
+						widthHatch.HatchProperties = new vdHatchProperties(VdConstFill.VdFillModeSolid);
+						widthHatch.HatchProperties.FillBkColor = new vdColor(vdColor.ColorType.ByBlock);
+						widthHatch.HatchProperties.DrawBoundary = true;
+						for (int outlineIndex = 0; outlineIndex < polyWidth.Count; outlineIndex++)
 						{
-							gPoints gPoints3 = polyWidth[num2];
-							if (gPoints3.Count != 0)
+							gPoints widthOutline = polyWidth[outlineIndex];
+							if (widthOutline.Count != 0)
 							{
-								vdPolyline vdPolyline2 = new vdPolyline();
-								vdPolyline2.VertexList = new Vertexes(gPoints3);
-								if (offsetParams[num2] == 0)
+								vdPolyline explodedPoly = new vdPolyline();
+								explodedPoly.VertexList = new Vertexes(widthOutline);
+								if (offsetParams[outlineIndex] == 0)
 								{
 									// Pieces whose offset parameter is 0 are open strips;
 									// appending them reversed makes a closed outline that can be
 									// filled.
-									for (int i = gPoints3.Count - 1; i >= 0; i--)
+									for (int i = widthOutline.Count - 1; i >= 0; i--)
 									{
-										vdPolyline2.VertexList.Add(gPoints3[i]);
+										explodedPoly.VertexList.Add(widthOutline[i]);
 									}
 								}
-								vdPolyline2.Flag = VdConstPlineFlag.PlFlagCLOSE;
-								vdPolyhatch2.PolyCurves.AddItem(new vdCurves(new vdCurve[] { vdPolyline2 }));
+								explodedPoly.Flag = VdConstPlineFlag.PlFlagCLOSE;
+								widthHatch.PolyCurves.AddItem(new vdCurves(new vdCurve[] { explodedPoly }));
 							}
 						}
-						vdEntities2.AddItem(vdPolyhatch2);
+						explodedEntities.AddItem(widthHatch);
 					}
 					else
 					{
-						bool flag = Is2D();
+						bool planarVerts = Is2D();
 						Matrix invertion2 = ECSMatrix.GetInvertion();
-						gPoint pointOnCurve = new gPoint();
+						gPoint explodeArcCenter = new gPoint();
 						double Radius = 0.0;
 						double StartAngle = 0.0;
 						double EndAngle = 0.0;
@@ -4328,30 +4328,30 @@ namespace MiviTro.Professional.vdFigures
 							}
 							vertex = invertion2.Transform(vertex);
 							vertex2 = invertion2.Transform(vertex2);
-							bool flag2 = false;
-							if (flag)
+							bool bulgeIsArc = false;
+							if (planarVerts)
 							{
-								flag2 = Globals.Bulge2Arc(vertex, vertex2, out pointOnCurve, out Radius, out StartAngle, out EndAngle);
+								bulgeIsArc = Globals.Bulge2Arc(vertex, vertex2, out explodeArcCenter, out Radius, out StartAngle, out EndAngle);
 							}
-							if (!flag2)
+							if (!bulgeIsArc)
 							{
-								vdLine vdLine2 = new vdLine();
-								vdLine2.MatchProperties(this, null);
-								vdLine2.PenWidth = num;
-								vdLine2.StartPoint = ECSMatrix.Transform(vertex.VertexPoint);
-								vdLine2.EndPoint = ECSMatrix.Transform(vertex2.VertexPoint);
-								vdEntities2.AddItem(vdLine2);
+								vdLine lineSeg = new vdLine();
+								lineSeg.MatchProperties(this, null);
+								lineSeg.PenWidth = constWidth;
+								lineSeg.StartPoint = ECSMatrix.Transform(vertex.VertexPoint);
+								lineSeg.EndPoint = ECSMatrix.Transform(vertex2.VertexPoint);
+								explodedEntities.AddItem(lineSeg);
 							}
 							else
 							{
-								vdArc vdArc2 = new vdArc();
-								vdArc2.MatchProperties(this, null);
-								vdArc2.Center = ECSMatrix.Transform(pointOnCurve);
-								vdArc2.Radius = Radius;
-								vdArc2.PenWidth = num;
-								vdArc2.StartAngle = StartAngle;
-								vdArc2.EndAngle = EndAngle;
-								vdEntities2.AddItem(vdArc2);
+								vdArc arcSeg = new vdArc();
+								arcSeg.MatchProperties(this, null);
+								arcSeg.Center = ECSMatrix.Transform(explodeArcCenter);
+								arcSeg.Radius = Radius;
+								arcSeg.PenWidth = constWidth;
+								arcSeg.StartAngle = StartAngle;
+								arcSeg.EndAngle = EndAngle;
+								explodedEntities.AddItem(arcSeg);
 							}
 						}
 					}
@@ -4359,14 +4359,14 @@ namespace MiviTro.Professional.vdFigures
 			}
 			if (exlodeHatch && HatchProperties != null && HatchProperties.FillMode != 0 && HatchProperties.FillMode != VdConstFill.VdFillModeSolid)
 			{
-				HatchProperties.Explode(ECSMatrix, vdEntities2);
+				HatchProperties.Explode(ECSMatrix, explodedEntities);
 			}
 			if (Document != null)
 			{
 				Document.PopMatchXproperties();
 				Document.UndoHistory.PopEnable();
 			}
-			return vdEntities2;
+			return explodedEntities;
 		}
 
 		public void Reverse()
@@ -4434,11 +4434,11 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return;
 			}
-			Matrix matrix = ECSMatrix * mat;
+			Matrix oldEcs = ECSMatrix * mat;
 			base.PenColor.Transformby(mat, ExtrusionVector);
-			Vertexes vertexes = VertexList.Clone() as Vertexes;
-			mat.Transform(vertexes);
-			VertexList = vertexes;
+			Vertexes transformedVertexes = VertexList.Clone() as Vertexes;
+			mat.Transform(transformedVertexes);
+			VertexList = transformedVertexes;
 			if ((object)StartTangent != (object)null)
 			{
 				double length = StartTangent.Length;
@@ -4457,17 +4457,17 @@ namespace MiviTro.Professional.vdFigures
 			}
 			if (mWidths != null)
 			{
-				DoubleArray doubleArray = mWidths.Clone() as DoubleArray;
-				for (int i = 0; i < doubleArray.Count; i++)
+				DoubleArray scaledWidths = mWidths.Clone() as DoubleArray;
+				for (int i = 0; i < scaledWidths.Count; i++)
 				{
-					doubleArray[i] *= mat.Properties.GetScaleXY();
+					scaledWidths[i] *= mat.Properties.GetScaleXY();
 				}
-				Widths = doubleArray;
+				Widths = scaledWidths;
 			}
 			base.Transformby(mat);
 			if (HatchProperties != null)
 			{
-				Matrix mat2 = matrix * ECSMatrix.GetInvertion();
+				Matrix mat2 = oldEcs * ECSMatrix.GetInvertion();
 				HatchProperties.Transformby(mat2);
 				HatchProperties.HatchOrigin = mat.Transform(HatchProperties.HatchOrigin);
 			}
