@@ -4496,7 +4496,7 @@ namespace MiviTro.Professional.vdFigures
 		{
 			lock (this)
 			{
-				double num = render.CurveResPixelSize;
+				double drawPixelSize = render.CurveResPixelSize;
 				if (ListStart(render))
 				{
 					return render.StatusDraw;
@@ -4504,11 +4504,11 @@ namespace MiviTro.Professional.vdFigures
 				vdRender.DrawStatus statusDraw = base.Draw(render);
 				if (statusDraw == vdRender.DrawStatus.Successed)
 				{
-					mSamplePoints = GetSamplePointsThis(render.CurveResolution, num);
+					mSamplePoints = GetSamplePointsThis(render.CurveResolution, drawPixelSize);
 					if (mSamplePoints.Count > 1)
 					{
-						bool flag = !ECSMatrix.IsUnitMatrix();
-						if (flag)
+						bool hasEcs = !ECSMatrix.IsUnitMatrix();
+						if (hasEcs)
 						{
 							render.PushMatrix(ECSMatrix);
 						}
@@ -4521,14 +4521,14 @@ namespace MiviTro.Professional.vdFigures
 						{
 							drawBoundary = true;
 						}
-						bool flag2 = render.Display != vdRender.DisplayMode.BOUNDINGBOX && HatchProperties != null;
-						if (flag2)
+						bool hatchFilled = render.Display != vdRender.DisplayMode.BOUNDINGBOX && HatchProperties != null;
+						if (hatchFilled)
 						{
 							statusDraw = HatchProperties.FillRegion(render);
-							flag2 = (statusDraw != vdRender.DrawStatus.Break);
+							hatchFilled = (statusDraw != vdRender.DrawStatus.Break);
 						}
-						bool flag3 = Thickness != 0.0 && flag2;
-						if (flag3)
+						bool fillTopFace = Thickness != 0.0 && hatchFilled;
+						if (fillTopFace)
 						{
 							Matrix mat = new Matrix();
 							mat.TranslateMatrix(0.0, 0.0, Thickness);
@@ -4538,34 +4538,34 @@ namespace MiviTro.Professional.vdFigures
 						}
 						if (statusDraw != vdRender.DrawStatus.Break)
 						{
-							double num2 = constantwidth();
-							if (render.Display != vdRender.DisplayMode.BOUNDINGBOX && HasWidths() && (num2 == 0.0 || render.PenStyle.LineType.IsSolid()))
+							double constDrawWidth = constantwidth();
+							if (render.Display != vdRender.DisplayMode.BOUNDINGBOX && HasWidths() && (constDrawWidth == 0.0 || render.PenStyle.LineType.IsSolid()))
 							{
 								// Only the OpenGL renderer keeps a constant width from the pen;
 								// other renderers draw widths solely through the strips.
 								if (!(render.ActiveRender is vdrawglRender))
 								{
-									num2 = 0.0;
+									constDrawWidth = 0.0;
 								}
-								vdGdiPenStyle vdGdiPenStyle2 = new vdGdiPenStyle(render);
-								vdGdiPenStyle2.SetLwWidth(0.0, null);
-								vdGdiPenStyle2.SetStdWidth(0.0);
-								vdGdiPenStyle2.LineType = null;
-								vdGdiPenStyle vdGdiPenStyle3 = render.LockPenStyle;
+								vdGdiPenStyle widthPen = new vdGdiPenStyle(render);
+								widthPen.SetLwWidth(0.0, null);
+								widthPen.SetStdWidth(0.0);
+								widthPen.LineType = null;
+								vdGdiPenStyle savedLockPen = render.LockPenStyle;
 								render.LockPenStyle = null;
-								render.PushPenstyle(vdGdiPenStyle2);
-								Vertexes vertexes = VertexList;
-								if (flag)
+								render.PushPenstyle(widthPen);
+								Vertexes drawVertexes = VertexList;
+								if (hasEcs)
 								{
-									vertexes = new Vertexes(VertexList);
-									ECSMatrix.GetInvertion().Transform(vertexes);
+									drawVertexes = new Vertexes(VertexList);
+									ECSMatrix.GetInvertion().Transform(drawVertexes);
 								}
 								vdArray<int> offsetParam;
-								vdArray<gPoints> polyWidth = OffsetStatic.getPolyWidth(vertexes, Flag == VdConstPlineFlag.PlFlagCLOSE, PenWidth, Widths, render.CurveResolution, render.PixelSize, out offsetParam);
+								vdArray<gPoints> polyWidth = OffsetStatic.getPolyWidth(drawVertexes, Flag == VdConstPlineFlag.PlFlagCLOSE, PenWidth, Widths, render.CurveResolution, render.PixelSize, out offsetParam);
 								for (int i = 0; i < polyWidth.Count; i++)
 								{
-									gPoints gPoints2 = polyWidth[i];
-									if (gPoints2.Count == 0)
+									gPoints outlineToFill = polyWidth[i];
+									if (outlineToFill.Count == 0)
 									{
 										continue;
 									}
@@ -4575,16 +4575,16 @@ namespace MiviTro.Professional.vdFigures
 										{
 											if (render.ActiveRender is vdrawglRender)
 											{
-												((vdrawglRender)render.ActiveRender).DrawHatchedPolyPolygon(this, new vdArray<gPoints>(new gPoints[] { gPoints2 }), null, new gPoint(), setSolidFill: true);
+												((vdrawglRender)render.ActiveRender).DrawHatchedPolyPolygon(this, new vdArray<gPoints>(new gPoints[] { outlineToFill }), null, new gPoint(), setSolidFill: true);
 											}
 											else
 											{
-												render.DrawSolidPolygon(this, gPoints2, vdRender.PolygonType.Simple);
+												render.DrawSolidPolygon(this, outlineToFill, vdRender.PolygonType.Simple);
 											}
 										}
 										else
 										{
-											render.DrawPLine(this, gPoints2);
+											render.DrawPLine(this, outlineToFill);
 										}
 									}
 									statusDraw = render.StatusDraw;
@@ -4600,16 +4600,16 @@ namespace MiviTro.Professional.vdFigures
 									render.PushMatrix(mat2);
 									for (int i = 0; i < polyWidth.Count; i++)
 									{
-										gPoints gPoints3 = polyWidth[i];
-										if (gPoints3.Count != 0 && offsetParam[i] != 0)
+										gPoints topOutline = polyWidth[i];
+										if (topOutline.Count != 0 && offsetParam[i] != 0)
 										{
 											if (render.ActiveRender is vdrawglRender)
 											{
-												((vdrawglRender)render.ActiveRender).DrawHatchedPolyPolygon(this, new vdArray<gPoints>(new gPoints[] { gPoints3 }), null, new gPoint(), setSolidFill: true);
+												((vdrawglRender)render.ActiveRender).DrawHatchedPolyPolygon(this, new vdArray<gPoints>(new gPoints[] { topOutline }), null, new gPoint(), setSolidFill: true);
 											}
 											else
 											{
-												render.DrawSolidPolygon(this, gPoints3, vdRender.PolygonType.Simple);
+												render.DrawSolidPolygon(this, topOutline, vdRender.PolygonType.Simple);
 											}
 											statusDraw = render.StatusDraw;
 											if (statusDraw == vdRender.DrawStatus.Break)
@@ -4624,10 +4624,10 @@ namespace MiviTro.Professional.vdFigures
 								{
 									for (int i = 0; i < polyWidth.Count; i++)
 									{
-										gPoints gPoints4 = polyWidth[i];
-										if (gPoints4.Count != 0)
+										gPoints edgeOutline = polyWidth[i];
+										if (edgeOutline.Count != 0)
 										{
-											render.DrawPLine(this, gPoints4, Thickness, vdRender.PolylineFlag.None);
+											render.DrawPLine(this, edgeOutline, Thickness, vdRender.PolylineFlag.None);
 											statusDraw = render.StatusDraw;
 											if (statusDraw == vdRender.DrawStatus.Break)
 											{
@@ -4637,7 +4637,7 @@ namespace MiviTro.Professional.vdFigures
 									}
 								}
 								render.PopPenstyle();
-								render.LockPenStyle = vdGdiPenStyle3;
+								render.LockPenStyle = savedLockPen;
 							}
 							else if (Thickness != 0.0 || drawBoundary)
 							{
@@ -4645,7 +4645,7 @@ namespace MiviTro.Professional.vdFigures
 								statusDraw = render.StatusDraw;
 							}
 						}
-						if (flag)
+						if (hasEcs)
 						{
 							render.PopMatrix();
 						}
@@ -4669,8 +4669,8 @@ namespace MiviTro.Professional.vdFigures
 			if (HasWidths())
 			{
 				Matrix invertion = ECSMatrix.GetInvertion();
-				Vertexes vertexes = new Vertexes(VertexList);
-				invertion.Transform(vertexes);
+				Vertexes meshVertexes = new Vertexes(VertexList);
+				invertion.Transform(meshVertexes);
 				double pixelSize = 0.0;
 				int curveResolution = CurveResolution;
 				if (curveResolution == 0 && Document != null)
@@ -4679,41 +4679,41 @@ namespace MiviTro.Professional.vdFigures
 					pixelSize = Document.ActivePureDrawEntities.CurveResPixelSize;
 				}
 				vdArray<int> offsetParams;
-				vdArray<gPoints> polyWidth = OffsetStatic.getPolyWidth(vertexes, Flag == VdConstPlineFlag.PlFlagCLOSE, PenWidth, Widths, curveResolution, pixelSize, out offsetParams);
-				vdPolyhatch vdPolyhatch2 = new vdPolyhatch();
-				vdPolyhatch2.MatchProperties(this, null);
-				vdPolyhatch2.PenWidth = 0.0;
-				vdPolyhatch2.LineWeight = VdConstLineWeight.LW_0;
-				vdPolyhatch2.Thickness = Thickness;
-				vdPolyhatch2.ExtrusionVector = ExtrusionVector;
-				vdPolyhatch2.HatchProperties = new vdHatchProperties(VdConstFill.VdFillModeSolid);
-				vdPolyhatch2.HatchProperties.FillBkColor = new vdColor(vdColor.ColorType.ByBlock);
-				vdPolyhatch2.HatchProperties.DrawBoundary = false;
+				vdArray<gPoints> polyWidth = OffsetStatic.getPolyWidth(meshVertexes, Flag == VdConstPlineFlag.PlFlagCLOSE, PenWidth, Widths, curveResolution, pixelSize, out offsetParams);
+				vdPolyhatch meshHatch = new vdPolyhatch();
+				meshHatch.MatchProperties(this, null);
+				meshHatch.PenWidth = 0.0;
+				meshHatch.LineWeight = VdConstLineWeight.LW_0;
+				meshHatch.Thickness = Thickness;
+				meshHatch.ExtrusionVector = ExtrusionVector;
+				meshHatch.HatchProperties = new vdHatchProperties(VdConstFill.VdFillModeSolid);
+				meshHatch.HatchProperties.FillBkColor = new vdColor(vdColor.ColorType.ByBlock);
+				meshHatch.HatchProperties.DrawBoundary = false;
 				for (int i = 0; i < polyWidth.Count; i++)
 				{
-					gPoints gPoints2 = polyWidth[i];
-					if (gPoints2.Count != 0)
+					gPoints meshOutline = polyWidth[i];
+					if (meshOutline.Count != 0)
 					{
-						vdPolyline vdPolyline2 = new vdPolyline();
-						vdPolyline2.VertexList = new Vertexes(gPoints2);
+						vdPolyline meshOutlinePoly = new vdPolyline();
+						meshOutlinePoly.VertexList = new Vertexes(meshOutline);
 						if (offsetParams[i] == 0)
 						{
-							for (int j = gPoints2.Count - 1; j >= 0; j--)
+							for (int j = meshOutline.Count - 1; j >= 0; j--)
 							{
-								vdPolyline2.VertexList.Add(gPoints2[j]);
+								meshOutlinePoly.VertexList.Add(meshOutline[j]);
 							}
 						}
-						vdPolyline2.Flag = VdConstPlineFlag.PlFlagCLOSE;
-						vdPolyhatch2.PolyCurves.AddItem(new vdCurves(new vdCurve[] { vdPolyline2 }));
+						meshOutlinePoly.Flag = VdConstPlineFlag.PlFlagCLOSE;
+						meshHatch.PolyCurves.AddItem(new vdCurves(new vdCurve[] { meshOutlinePoly }));
 					}
 				}
-				return vdPolyhatch2.ToMesh(curveResolution);
+				return meshHatch.ToMesh(curveResolution);
 			}
 			gPoints samplePoints = GetSamplePoints(CurveResolution, 0.0);
-			bool flag;
+			bool fillMesh;
 			if (HatchProperties != null && HatchProperties.FillMode != 0)
 			{
-				flag = true;
+				fillMesh = true;
 				if (!samplePoints.IsClosed())
 				{
 					samplePoints.makeClosed();
@@ -4721,11 +4721,11 @@ namespace MiviTro.Professional.vdFigures
 			}
 			else
 			{
-				flag = false;
+				fillMesh = false;
 			}
-			vdArray<gPoints> vdArray2 = new vdArray<gPoints>();
-			vdArray2.AddItem(samplePoints);
-			return vdFigure.ToMesh(this, vdArray2, Thickness, flag, false);
+			vdArray<gPoints> meshContours = new vdArray<gPoints>();
+			meshContours.AddItem(samplePoints);
+			return vdFigure.ToMesh(this, meshContours, Thickness, fillMesh, false);
 		}
 
 		private void AddSegment(gPoints prevpois, gPoints points, Matrix mInv, vdArray<SimplePolygonSegment> ret)
@@ -4784,75 +4784,75 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		public vdArray<SimplePolygonSegment> GetPolygonsAreas(double angle_direction)
 		{
-			vdPolyline vdPolyline2 = (vdPolyline)Clone(null);
-			if (!vdPolyline2.IsClockwise())
+			vdPolyline rotatedCopy = (vdPolyline)Clone(null);
+			if (!rotatedCopy.IsClockwise())
 			{
-				vdPolyline2.Reverse();
+				rotatedCopy.Reverse();
 			}
 			Matrix matrix = new Matrix();
-			matrix.Multiply(vdPolyline2.ECSMatrix.GetInvertion());
+			matrix.Multiply(rotatedCopy.ECSMatrix.GetInvertion());
 			matrix.RotateZMatrix(0.0 - angle_direction);
 			Matrix invertion = matrix.GetInvertion();
-			vdPolyline2.Transformby(matrix);
-			vdArray<SimplePolygonSegment> vdArray = new vdArray<SimplePolygonSegment>();
-			gPoints gPoints2 = new gPoints();
-			foreach (Vertex item in (IEnumerable)vdPolyline2.VertexList)
+			rotatedCopy.Transformby(matrix);
+			vdArray<SimplePolygonSegment> areaSegments = new vdArray<SimplePolygonSegment>();
+			gPoints cornerPoints = new gPoints();
+			foreach (Vertex item in (IEnumerable)rotatedCopy.VertexList)
 			{
-				gPoints2.Add(item);
+				cornerPoints.Add(item);
 			}
-			vdArray<gPoints> vdArray2 = new vdArray<gPoints>();
-			vdArray2.AddItem(gPoints2);
+			vdArray<gPoints> clipSource = new vdArray<gPoints>();
+			clipSource.AddItem(cornerPoints);
 			vdArray<ClippingOperation> plOp = new vdArray<ClippingOperation>();
 			plOp.AddItem(ClippingOperation.XOr);
 			SimplePolygonSegment simplePolygonSegment = null;
-			object countoursPolygonObject = PolygonClipper.getCountoursPolygonObject(vdArray2, plOp);
+			object countoursPolygonObject = PolygonClipper.getCountoursPolygonObject(clipSource, plOp);
 			if (countoursPolygonObject != null)
 			{
-				vdArray<gPoints> countours = PolygonClipper.getCountours(countoursPolygonObject, vdArray2);
+				vdArray<gPoints> countours = PolygonClipper.getCountours(countoursPolygonObject, clipSource);
 				if (countours != null)
 				{
-					foreach (gPoints item2 in countours)
+					foreach (gPoints areaContour in countours)
 					{
-						gPoints gPoints3 = new gPoints();
-						gPoints3.AddRange(item2);
-						gPoints3.shortAscendingY();
-						foreach (object item3 in (IEnumerable)gPoints3)
+						gPoints levelPoints = new gPoints();
+						levelPoints.AddRange(areaContour);
+						levelPoints.shortAscendingY();
+						foreach (object item3 in (IEnumerable)levelPoints)
 						{
 							((gPoint)item3).x = 0.0;
 						}
-						gPoints3.RemoveEqualPoints();
+						levelPoints.RemoveEqualPoints();
 						gPoints prevpois = null;
-						foreach (gPoint item4 in (IEnumerable)gPoints3)
+						foreach (gPoint level in (IEnumerable)levelPoints)
 						{
-							gPoints gPoints6 = new gPoints();
-							gPoints6.AddRange(item2);
-							gPoints6.RemoveEqualPoints();
-							gPoints allHorizodalLinePoints = gPoints6.GetAllHorizodalLinePoints(item4.y);
+							gPoints contourCopy = new gPoints();
+							contourCopy.AddRange(areaContour);
+							contourCopy.RemoveEqualPoints();
+							gPoints allHorizodalLinePoints = contourCopy.GetAllHorizodalLinePoints(level.y);
 							if (prevpois != null)
 							{
 								if (prevpois.Count < 3 && allHorizodalLinePoints.Count < 3)
 								{
-									AddSegment(prevpois, allHorizodalLinePoints, invertion, vdArray);
+									AddSegment(prevpois, allHorizodalLinePoints, invertion, areaSegments);
 								}
 								else
 								{
 									gPoints points = allHorizodalLinePoints;
-									gPoints gPoints8 = prevpois;
+									gPoints lowerPoints = prevpois;
 									if (prevpois.Count > 2)
 									{
 										double y = prevpois[0].y + 0.0001;
-										gPoints allHorizodalLinePoints2 = item2.GetAllHorizodalLinePoints(y);
-										gPoints8 = new gPoints();
+										gPoints allHorizodalLinePoints2 = areaContour.GetAllHorizodalLinePoints(y);
+										lowerPoints = new gPoints();
 										foreach (gPoint item5 in (IEnumerable)allHorizodalLinePoints2)
 										{
 											prevpois.shortByPointOrigin(item5);
-											gPoints8.Add(prevpois[0]);
+											lowerPoints.Add(prevpois[0]);
 										}
 									}
 									if (allHorizodalLinePoints.Count > 2)
 									{
 										double y2 = allHorizodalLinePoints[0].y - 0.0001;
-										gPoints allHorizodalLinePoints3 = item2.GetAllHorizodalLinePoints(y2);
+										gPoints allHorizodalLinePoints3 = areaContour.GetAllHorizodalLinePoints(y2);
 										points = new gPoints();
 										foreach (gPoint item6 in (IEnumerable)allHorizodalLinePoints3)
 										{
@@ -4860,7 +4860,7 @@ namespace MiviTro.Professional.vdFigures
 											points.Add(allHorizodalLinePoints[0]);
 										}
 									}
-									AddSegment(gPoints8, points, invertion, vdArray);
+									AddSegment(lowerPoints, points, invertion, areaSegments);
 								}
 							}
 							prevpois = allHorizodalLinePoints;
@@ -4870,27 +4870,27 @@ namespace MiviTro.Professional.vdFigures
 			}
 			Vertex vertexItem;
 			Vertex vertexItem2;
-			for (int i = 0; i < vdPolyline2.VertexList.Count; i++)
+			for (int i = 0; i < rotatedCopy.VertexList.Count; i++)
 			{
-				vertexItem = vdPolyline2.VertexList[i];
-				if (i == vdPolyline2.VertexList.Count - 1)
+				vertexItem = rotatedCopy.VertexList[i];
+				if (i == rotatedCopy.VertexList.Count - 1)
 				{
-					vertexItem2 = vdPolyline2.VertexList[0];
+					vertexItem2 = rotatedCopy.VertexList[0];
 				}
 				else
 				{
-					vertexItem2 = vdPolyline2.VertexList[i + 1];
+					vertexItem2 = rotatedCopy.VertexList[i + 1];
 				}
 				if (Globals.Bulge2Arc(vertexItem, vertexItem2, out var pointOnCurve, out var Radius, out var StartAngle, out var EndAngle))
 				{
 					simplePolygonSegment = new SimplePolygonSegment(SimplePolygonSegment.GeometryType.Chord, gPoints.Create(vertexItem, vertexItem2, gPoint.Polar(pointOnCurve, StartAngle + Globals.FixAngle(EndAngle - StartAngle) / 2.0, Radius)), vertexItem.Bulge > 0.0, invertion);
 					if (simplePolygonSegment.IsValid)
 					{
-						vdArray.AddItem(simplePolygonSegment);
+						areaSegments.AddItem(simplePolygonSegment);
 					}
 				}
 			}
-			return vdArray;
+			return areaSegments;
 		}
 
 		/// <summary>
