@@ -4899,44 +4899,44 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		public int ChamferAtIndex(int index, double argument1, double argument2, vdDocument.ChamferMethodEnum method, bool trim, vdEntities result)
 		{
-			int result2 = 0;
+			int chamfered = 0;
 			if (Globals.AreEqual(argument1, 0.0, Globals.DefaultLinearEquality) || Globals.AreEqual(argument2, 0.0, Globals.DefaultLinearEquality))
 			{
-				return result2;
+				return chamfered;
 			}
 			if (SPlineFlag != 0)
 			{
-				return result2;
+				return chamfered;
 			}
 			if (!ExtrusionVector.Is001())
 			{
-				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
+				vdPolyline flatChamferCopy = (vdPolyline)Clone(Document);
 				Matrix eCSMatrix = new Matrix(ECSMatrix);
-				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, CheckMirror: false);
-				vdPolyline2.ExtrusionVector = new Vector();
-				result2 = vdPolyline2.ChamferAtIndex(index, argument1, argument2, method, trim, result);
-				eCSMatrix.Transform(vdPolyline2.VertexList, CheckMirror: false);
-				VertexList = vdPolyline2.VertexList;
+				eCSMatrix.GetInvertion().Transform(flatChamferCopy.VertexList, CheckMirror: false);
+				flatChamferCopy.ExtrusionVector = new Vector();
+				chamfered = flatChamferCopy.ChamferAtIndex(index, argument1, argument2, method, trim, result);
+				eCSMatrix.Transform(flatChamferCopy.VertexList, CheckMirror: false);
+				VertexList = flatChamferCopy.VertexList;
 				Update();
-				return result2;
+				return chamfered;
 			}
 			if (index < 1)
 			{
-				return result2;
+				return chamfered;
 			}
 			if (index > VertexList.Count)
 			{
-				return result2;
+				return chamfered;
 			}
-			gPoint gPoint2 = null;
-			gPoint gPoint3 = null;
-			gPoint gPoint4 = null;
-			gPoint gPoint5 = null;
-			gPoint gPoint6 = null;
+			gPoint prevCorner = null;
+			gPoint chamferCorner = null;
+			gPoint nextCorner = null;
+			gPoint chamferStart = null;
+			gPoint chamferEnd = null;
 			gPoints samplePoints = GetSamplePoints(0, 0.0);
-			int num = index;
-			int num2 = index + 1;
-			bool flag = true;
+			int startVertexIndex = index;
+			int endVertexIndex = index + 1;
+			bool insertEnd = true;
 			if (samplePoints[samplePoints.Count - 1].AreEqual(samplePoints[samplePoints.Count - 2]))
 			{
 				samplePoints.RemoveLast();
@@ -4947,160 +4947,160 @@ namespace MiviTro.Professional.vdFigures
 				{
 					if (VertexList.IsClosed())
 					{
-						gPoint2 = VertexList[index - 1].AsgPoint();
-						gPoint3 = samplePoints[0];
-						gPoint4 = samplePoints[1];
-						num = index;
-						num2 = 0;
-						flag = false;
+						prevCorner = VertexList[index - 1].AsgPoint();
+						chamferCorner = samplePoints[0];
+						nextCorner = samplePoints[1];
+						startVertexIndex = index;
+						endVertexIndex = 0;
+						insertEnd = false;
 						Flag = VdConstPlineFlag.PlFlagCLOSE;
 					}
 					else
 					{
-						gPoint2 = VertexList[index - 1].AsgPoint();
-						gPoint3 = samplePoints[0];
-						gPoint4 = samplePoints[1];
-						num = 0;
-						num2 = 1;
+						prevCorner = VertexList[index - 1].AsgPoint();
+						chamferCorner = samplePoints[0];
+						nextCorner = samplePoints[1];
+						startVertexIndex = 0;
+						endVertexIndex = 1;
 					}
 				}
 				else
 				{
-					return result2;
+					return chamfered;
 				}
 			}
 			else
 			{
-				gPoint2 = VertexList[index - 1].AsgPoint();
-				gPoint3 = VertexList[index].AsgPoint();
+				prevCorner = VertexList[index - 1].AsgPoint();
+				chamferCorner = VertexList[index].AsgPoint();
 				if (index == VertexList.Count - 1)
 				{
 					if (Flag == VdConstPlineFlag.PlFlagCLOSE || VertexList.IsClosed())
 					{
-						gPoint4 = samplePoints[0];
+						nextCorner = samplePoints[0];
 					}
 					else
 					{
-						return result2;
+						return chamfered;
 					}
 				}
 				else
 				{
-					gPoint4 = VertexList[index + 1].AsgPoint();
+					nextCorner = VertexList[index + 1].AsgPoint();
 				}
 			}
 			if (method == vdDocument.ChamferMethodEnum.Distance)
 			{
-				double num3 = gPoint3.Distance3D(gPoint2);
-				double a = Math.Abs(argument1);
-				double num4 = gPoint3.Distance3D(gPoint4);
-				double a2 = Math.Abs(argument2);
-				if (num3 < a || num4 < a2)
+				double prevDist = chamferCorner.Distance3D(prevCorner);
+				double absArgument1 = Math.Abs(argument1);
+				double nextDist = chamferCorner.Distance3D(nextCorner);
+				double absArgument2 = Math.Abs(argument2);
+				if (prevDist < absArgument1 || nextDist < absArgument2)
 				{
-					return result2;
+					return chamfered;
 				}
-				gPoint5 = gPoint3.Polar(gPoint3.GetAngle(gPoint2), argument1);
-				gPoint6 = gPoint3.Polar(gPoint3.GetAngle(gPoint4), argument2);
+				chamferStart = chamferCorner.Polar(chamferCorner.GetAngle(prevCorner), argument1);
+				chamferEnd = chamferCorner.Polar(chamferCorner.GetAngle(nextCorner), argument2);
 			}
 			else
 			{
-				gPoint5 = gPoint3.Polar(gPoint3.GetAngle(gPoint2), argument1);
-				if (!Globals.PointOnLine(gPoint2, gPoint3, gPoint5))
+				chamferStart = chamferCorner.Polar(chamferCorner.GetAngle(prevCorner), argument1);
+				if (!Globals.PointOnLine(prevCorner, chamferCorner, chamferStart))
 				{
-					return result2;
+					return chamfered;
 				}
-				gPoint gPoint8 = gPoint5.Polar(Globals.FixAngle(gPoint3.GetAngle(gPoint2) - argument2), 1.0);
-				gPoints gPoints3 = new gPoints();
-				IntersectWith(new vdLine(null, gPoint5, gPoint8), VdConstInters.VdIntExtendArg, gPoints3);
-				if (gPoints3.Count == 2)
+				gPoint angleGuide = chamferStart.Polar(Globals.FixAngle(chamferCorner.GetAngle(prevCorner) - argument2), 1.0);
+				gPoints chamferHits = new gPoints();
+				IntersectWith(new vdLine(null, chamferStart, angleGuide), VdConstInters.VdIntExtendArg, chamferHits);
+				if (chamferHits.Count == 2)
 				{
-					gPoints3.shortByPointOrigin(gPoint5);
-					gPoint6 = gPoints3[1];
-					if (!Globals.PointOnLine(gPoint3, gPoint4, gPoint6))
+					chamferHits.shortByPointOrigin(chamferStart);
+					chamferEnd = chamferHits[1];
+					if (!Globals.PointOnLine(chamferCorner, nextCorner, chamferEnd))
 					{
-						return result2;
+						return chamfered;
 					}
 				}
 				else
 				{
-					return result2;
+					return chamfered;
 				}
 			}
 			if (trim)
 			{
-				Vertexes vertexes = VertexList.Clone() as Vertexes;
-				vertexes[num] = new Vertex(gPoint5);
-				if (flag)
+				Vertexes trimmedVertexes = VertexList.Clone() as Vertexes;
+				trimmedVertexes[startVertexIndex] = new Vertex(chamferStart);
+				if (insertEnd)
 				{
-					vertexes.InsertAt(num2, new Vertex(gPoint6));
+					trimmedVertexes.InsertAt(endVertexIndex, new Vertex(chamferEnd));
 				}
 				else
 				{
-					vertexes[num2] = new Vertex(gPoint6);
+					trimmedVertexes[endVertexIndex] = new Vertex(chamferEnd);
 				}
-				VertexList = vertexes;
+				VertexList = trimmedVertexes;
 				Update();
-				result2 = 1;
+				chamfered = 1;
 			}
 			else
 			{
 				result.SetUnRegisterDocument(Document);
-				vdLine vdLine2 = new vdLine(Document, gPoint5, gPoint6);
-				result.AddItem(vdLine2);
-				result2 = 1;
+				vdLine chamferLine = new vdLine(Document, chamferStart, chamferEnd);
+				result.AddItem(chamferLine);
+				chamfered = 1;
 			}
-			return result2;
+			return chamfered;
 		}
 
 		public int Chamfer(double argument1, double argument2, vdDocument.ChamferMethodEnum method, bool trim, out vdEntities result)
 		{
-			int num = 0;
+			int chamferTotal = 0;
 			result = new vdEntities();
 			if (Globals.AreEqual(argument1, 0.0, Globals.DefaultLinearEquality) || Globals.AreEqual(argument2, 0.0, Globals.DefaultLinearEquality))
 			{
-				return num;
+				return chamferTotal;
 			}
 			if (SPlineFlag != 0)
 			{
-				return num;
+				return chamferTotal;
 			}
 			if (!ExtrusionVector.Is001())
 			{
-				vdPolyline vdPolyline2 = (vdPolyline)Clone(Document);
+				vdPolyline flatChamferPoly = (vdPolyline)Clone(Document);
 				Matrix eCSMatrix = new Matrix(ECSMatrix);
-				eCSMatrix.GetInvertion().Transform(vdPolyline2.VertexList, CheckMirror: false);
-				vdPolyline2.ExtrusionVector = new Vector();
-				num = vdPolyline2.Chamfer(argument1, argument2, method, trim, out result);
-				eCSMatrix.Transform(vdPolyline2.VertexList, CheckMirror: false);
-				VertexList = vdPolyline2.VertexList;
+				eCSMatrix.GetInvertion().Transform(flatChamferPoly.VertexList, CheckMirror: false);
+				flatChamferPoly.ExtrusionVector = new Vector();
+				chamferTotal = flatChamferPoly.Chamfer(argument1, argument2, method, trim, out result);
+				eCSMatrix.Transform(flatChamferPoly.VertexList, CheckMirror: false);
+				VertexList = flatChamferPoly.VertexList;
 				Update();
-				return num;
+				return chamferTotal;
 			}
-			bool flag = false;
+			bool passedEnd = false;
 			// After a trimmed chamfer a vertex is inserted, so the index jumps by two to reach the
 			// next original corner.
-			int num2 = 1;
-			while (!flag)
+			int chamferIndex = 1;
+			while (!passedEnd)
 			{
-				if (ChamferAtIndex(num2, argument1, argument2, method, trim, result) == 0)
+				if (ChamferAtIndex(chamferIndex, argument1, argument2, method, trim, result) == 0)
 				{
-					num2++;
+					chamferIndex++;
 				}
 				else
 				{
-					num2++;
+					chamferIndex++;
 					if (trim)
 					{
-						num2++;
+						chamferIndex++;
 					}
-					num++;
+					chamferTotal++;
 				}
-				if (num2 > VertexList.Count + 1)
+				if (chamferIndex > VertexList.Count + 1)
 				{
-					flag = true;
+					passedEnd = true;
 				}
 			}
-			return num;
+			return chamferTotal;
 		}
 
 		public bool CreateBulge(gPoint Spt, gPoint Ept, gPoint Mpt)
@@ -5108,20 +5108,20 @@ namespace MiviTro.Professional.vdFigures
 			Spt = ECSMatrix.GetInvertion().Transform(Spt);
 			Ept = ECSMatrix.GetInvertion().Transform(Ept);
 			Mpt = ECSMatrix.GetInvertion().Transform(Mpt);
-			int num = VertexList.FindVertexPoint(Spt);
-			int num2 = VertexList.FindVertexPoint(Ept);
-			if (num == -1 || num2 == -1)
+			int startIdx = VertexList.FindVertexPoint(Spt);
+			int endIdx = VertexList.FindVertexPoint(Ept);
+			if (startIdx == -1 || endIdx == -1)
 			{
 				return false;
 			}
-			if (num > num2)
+			if (startIdx > endIdx)
 			{
-				gPoint gPoint2 = new gPoint(Spt);
+				gPoint swapPt = new gPoint(Spt);
 				Spt = new gPoint(Ept);
-				Ept = new gPoint(gPoint2);
-				int num3 = num;
-				num = num2;
-				num2 = num3;
+				Ept = new gPoint(swapPt);
+				int swapIdx = startIdx;
+				startIdx = endIdx;
+				endIdx = swapIdx;
 			}
 			gPoint Center = null;
 			double Radius = 0.0;
@@ -5131,20 +5131,20 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return false;
 			}
-			double num4 = Globals.Arc2Bulge(Center, Radius, StartAngle, EndAngle);
+			double newBulge = Globals.Arc2Bulge(Center, Radius, StartAngle, EndAngle);
 			if (!Spt.AreEqual(Center.Polar(StartAngle, Radius), Globals.DefaultPointEquality))
 			{
-				num4 *= -1.0;
+				newBulge *= -1.0;
 			}
-			Vertexes vertexes = new Vertexes(VertexList);
-			ECSMatrix.GetInvertion().Transform(vertexes);
-			vertexes[num].Bulge = num4;
-			for (int i = num + 1; i < num2; i++)
+			Vertexes bulgeVertexes = new Vertexes(VertexList);
+			ECSMatrix.GetInvertion().Transform(bulgeVertexes);
+			bulgeVertexes[startIdx].Bulge = newBulge;
+			for (int i = startIdx + 1; i < endIdx; i++)
 			{
-				vertexes.RemoveAt(num + 1);
+				bulgeVertexes.RemoveAt(startIdx + 1);
 			}
-			ECSMatrix.Transform(vertexes);
-			VertexList = vertexes;
+			ECSMatrix.Transform(bulgeVertexes);
+			VertexList = bulgeVertexes;
 			Update();
 			return true;
 		}
@@ -5156,15 +5156,15 @@ namespace MiviTro.Professional.vdFigures
 		public int AutoBulge(double tolerance)
 		{
 			int result = 0;
-			Vertexes vertexes = new Vertexes(VertexList);
-			ECSMatrix.GetInvertion().Transform(vertexes);
+			Vertexes ecsBulgeVertexes = new Vertexes(VertexList);
+			ECSMatrix.GetInvertion().Transform(ecsBulgeVertexes);
 			double defaultBulgeEquality = Globals.DefaultBulgeEquality;
 			Globals.DefaultBulgeEquality = 0.0001;
 			bool flag = false;
 			int index = 0;
 			while (!flag)
 			{
-				if (CreatePolylineArc4P(vertexes, index, tolerance))
+				if (CreatePolylineArc4P(ecsBulgeVertexes, index, tolerance))
 				{
 					index = 0;
 				}
@@ -5173,14 +5173,14 @@ namespace MiviTro.Professional.vdFigures
 					result++;
 					index++;
 				}
-				if (index > vertexes.Count - 3)
+				if (index > ecsBulgeVertexes.Count - 3)
 				{
 					break;
 				}
 			}
 			Globals.DefaultBulgeEquality = defaultBulgeEquality;
-			ECSMatrix.Transform(vertexes);
-			VertexList = vertexes;
+			ECSMatrix.Transform(ecsBulgeVertexes);
+			VertexList = ecsBulgeVertexes;
 			Update();
 			return result;
 		}
@@ -5192,22 +5192,22 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		private bool CreatePolylineArc4P(Vertexes verts, int index, double tolerance)
 		{
-			int num = index;
-			if (num > verts.Count - 4)
+			int firstIndex = index;
+			if (firstIndex > verts.Count - 4)
 			{
 				return false;
 			}
 			if (tolerance != 0.0)
 			{
-				if (gPoint.Distance2D(verts[num], verts[num + 1]) > tolerance)
+				if (gPoint.Distance2D(verts[firstIndex], verts[firstIndex + 1]) > tolerance)
 				{
 					return false;
 				}
-				if (gPoint.Distance2D(verts[num + 1], verts[num + 2]) > tolerance)
+				if (gPoint.Distance2D(verts[firstIndex + 1], verts[firstIndex + 2]) > tolerance)
 				{
 					return false;
 				}
-				if (gPoint.Distance2D(verts[num + 2], verts[num + 3]) > tolerance)
+				if (gPoint.Distance2D(verts[firstIndex + 2], verts[firstIndex + 3]) > tolerance)
 				{
 					return false;
 				}
@@ -5216,21 +5216,21 @@ namespace MiviTro.Professional.vdFigures
 			double Radius = 0.0;
 			double StartAngle = 0.0;
 			double EndAngle = 0.0;
-			if (!Globals.ArcFrom3Points(verts[num], verts[num + 3], verts[num + 1], out Center, out Radius, out StartAngle, out EndAngle))
+			if (!Globals.ArcFrom3Points(verts[firstIndex], verts[firstIndex + 3], verts[firstIndex + 1], out Center, out Radius, out StartAngle, out EndAngle))
 			{
 				return false;
 			}
-			if (Globals.PointOnArc(Center, Radius, StartAngle, EndAngle, verts[num + 2]))
+			if (Globals.PointOnArc(Center, Radius, StartAngle, EndAngle, verts[firstIndex + 2]))
 			{
-				double num2 = Globals.Arc2Bulge(Center, Radius, StartAngle, EndAngle);
-				if (!((gPoint)verts[num]).AreEqual(Center.Polar(StartAngle, Radius), Globals.DefaultPointEquality))
+				double fitBulge = Globals.Arc2Bulge(Center, Radius, StartAngle, EndAngle);
+				if (!((gPoint)verts[firstIndex]).AreEqual(Center.Polar(StartAngle, Radius), Globals.DefaultPointEquality))
 				{
-					num2 *= -1.0;
+					fitBulge *= -1.0;
 				}
-				verts[num].Bulge = num2;
-				for (int i = num; i < num + 2; i++)
+				verts[firstIndex].Bulge = fitBulge;
+				for (int i = firstIndex; i < firstIndex + 2; i++)
 				{
-					verts.RemoveAt(num + 1);
+					verts.RemoveAt(firstIndex + 1);
 				}
 				CreatePolylineArc4P(verts, index, 0.0);
 				return true;
@@ -5332,21 +5332,21 @@ namespace MiviTro.Professional.vdFigures
 		/// </summary>
 		public override int GetCompareHash()
 		{
-			int num = 17;
-			num = num * 23 + GetType().GetHashCode();
-			num = num * 23 + Flag.GetHashCode();
+			int compareHash = 17;
+			compareHash = compareHash * 23 + GetType().GetHashCode();
+			compareHash = compareHash * 23 + Flag.GetHashCode();
 			int compareHashCode = VertexList.GetCompareHashCode();
 			if (compareHashCode == 0)
 			{
 				return 0;
 			}
-			num = num * 23 + compareHashCode;
-			num = num * 23 + SPlineFlag.GetHashCode();
+			compareHash = compareHash * 23 + compareHashCode;
+			compareHash = compareHash * 23 + SPlineFlag.GetHashCode();
 			if (HatchProperties != null)
 			{
-				num = num * 23 + HatchProperties.GetCompareHashCode();
+				compareHash = compareHash * 23 + HatchProperties.GetCompareHashCode();
 			}
-			return num;
+			return compareHash;
 		}
 	}
 }
