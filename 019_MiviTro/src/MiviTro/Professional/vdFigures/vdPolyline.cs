@@ -2617,12 +2617,12 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return null;
 			}
-			int num = SegmentIndexFromPoint(pointOnCurve, Globals.DefaultPointEquality);
-			if (num < 0)
+			int tangentSegIndex = SegmentIndexFromPoint(pointOnCurve, Globals.DefaultPointEquality);
+			if (tangentSegIndex < 0)
 			{
 				return null;
 			}
-			vdCurve figureAtSegmentIndex = GetFigureAtSegmentIndex(num);
+			vdCurve figureAtSegmentIndex = GetFigureAtSegmentIndex(tangentSegIndex);
 			if (figureAtSegmentIndex == null)
 			{
 				return null;
@@ -2834,7 +2834,7 @@ namespace MiviTro.Professional.vdFigures
 						}
 						else
 						{
-							// The bulge must be set before InsertVertex, because the index num
+							// The bulge must be set before InsertVertex, because the index insertSegIndex
 							// still refers to the start vertex of the segment being split only
 							// until the new vertex is inserted after it.
 							VertexList[insertSegIndex].Bulge = PreviousBulge;
