@@ -77,17 +77,17 @@ namespace MiviTro.Professional.vdCollections
 		/// </summary>
 		private bool RaiseOnAddItem(object item)
 		{
-			bool flag = false;
+			bool cancelAdd = false;
 			if (Document != null)
-				flag = Document.RaiseOnSelectionsAddItem(this, item as vdSelection);
-			if (flag == false)
+				cancelAdd = Document.RaiseOnSelectionsAddItem(this, item as vdSelection);
+			if (cancelAdd == false)
 			{
 				if (this.OnAddItem != null)
 				{
-					this.OnAddItem(this, item, ref flag);
+					this.OnAddItem(this, item, ref cancelAdd);
 				}
 			}
-			return flag;
+			return cancelAdd;
 		}
 
 		/// <summary>
@@ -100,16 +100,16 @@ namespace MiviTro.Professional.vdCollections
 			// The Guid part makes a clash unlikely. The counter still guarantees the loop ends
 			// with a name that FindName does not find. For example, prefix "P" gives "P1_<guid>",
 			// then "P2_<guid>" if that one is taken.
-			string str = Guid.NewGuid().ToString();
-			int num = 0;
-			string str2;
+			string guidText = Guid.NewGuid().ToString();
+			int nameCounter = 0;
+			string tableName;
 			do
 			{
-				num++;
-				str2 = prefix + num.ToString() + "_" + str;
+				nameCounter++;
+				tableName = prefix + nameCounter.ToString() + "_" + guidText;
 			}
-			while (this.FindName(str2) != null);
-			return str2;
+			while (this.FindName(tableName) != null);
+			return tableName;
 		}
 
 		/// <summary>
@@ -299,13 +299,13 @@ namespace MiviTro.Professional.vdCollections
 		{
 			if (!this.FindItem(Object)) return false;
 			mdictionary.Remove(Object.Id);
-			bool flag = mList.RemoveItem(Object);
-			if (flag && Object.Owner == this)
+			bool selectionRemoved = mList.RemoveItem(Object);
+			if (selectionRemoved && Object.Owner == this)
 			{
 				Object.InternalSetOwner(null);
 			}
 			this.RaiseOnRemoveItem(Object);
-			return flag;
+			return selectionRemoved;
 		}
 		/// <summary>
 		/// Change the specified vdSelection render order.
@@ -943,16 +943,16 @@ namespace MiviTro.Professional.vdCollections
 		{
 			// Same scheme as the selection variant. The result is checked against FindName, so it
 			// never matches an existing style name.
-			string str = Guid.NewGuid().ToString();
-			int num = 0;
-			string str2;
+			string styleGuidText = Guid.NewGuid().ToString();
+			int styleCounter = 0;
+			string styleTableName;
 			do
 			{
-				num++;
-				str2 = prefix + num.ToString() + "_" + str;
+				styleCounter++;
+				styleTableName = prefix + styleCounter.ToString() + "_" + styleGuidText;
 			}
-			while (this.FindName(str2) != null);
-			return str2;
+			while (this.FindName(styleTableName) != null);
+			return styleTableName;
 		}
 
 		/// <summary>
@@ -964,22 +964,22 @@ namespace MiviTro.Professional.vdCollections
 			// Two passes are used: the first counts the matches so the array can be created at its
 			// exact size, and the second fills it. The result is sorted using the items' own
 			// comparison. An empty collection gives a zero-length array.
-			int num = 0;
+			int visibleCount = 0;
 			foreach (vdPrimaries.vdTextstyle textstyle in this)
 			{
 				if ((!textstyle.Deleted) && textstyle.VisibleOnForms)
 				{
-					num++;
+					visibleCount++;
 				}
 			}
-			System.Array destinationArray = Array.CreateInstance(typeof(vdPrimaries.vdTextstyle), num);
-			num = 0;
+			System.Array destinationArray = Array.CreateInstance(typeof(vdPrimaries.vdTextstyle), visibleCount);
+			visibleCount = 0;
 			foreach (vdPrimaries.vdTextstyle textstyle in this)
 			{
 				if ((!textstyle.Deleted) && textstyle.VisibleOnForms)
 				{
-					destinationArray.SetValue(textstyle, num);
-					num++;
+					destinationArray.SetValue(textstyle, visibleCount);
+					visibleCount++;
 				}
 			}
 			Array.Sort(destinationArray);
@@ -993,22 +993,22 @@ namespace MiviTro.Professional.vdCollections
 		{
 			// Same two-pass fill as above, but the result keeps the collection order and is not
 			// sorted.
-			int num = 0;
+			int liveCount = 0;
 			foreach (vdPrimaries.vdTextstyle textstyle in this)
 			{
 				if (!textstyle.Deleted)
 				{
-					num++;
+					liveCount++;
 				}
 			}
-			System.Array destinationArray = Array.CreateInstance(typeof(vdPrimaries.vdTextstyle), num);
-			num = 0;
+			System.Array destinationArray = Array.CreateInstance(typeof(vdPrimaries.vdTextstyle), liveCount);
+			liveCount = 0;
 			foreach (vdPrimaries.vdTextstyle textstyle in this)
 			{
 				if (!textstyle.Deleted)
 				{
-					destinationArray.SetValue(textstyle, num);
-					num++;
+					destinationArray.SetValue(textstyle, liveCount);
+					liveCount++;
 				}
 			}
 			return destinationArray;
@@ -1053,15 +1053,15 @@ namespace MiviTro.Professional.vdCollections
 		{
 			// The count shown leaves out deleted styles and those hidden from forms, so it can be
 			// lower than Count.
-			int num = 0;
+			int shownCount = 0;
 			foreach (vdPrimaries.vdTextstyle textstyle in this)
 			{
 				if (textstyle.VisibleOnForms && !textstyle.Deleted)
 				{
-					num++;
+					shownCount++;
 				}
 			}
-			return num.ToString() + " Items";
+			return shownCount.ToString() + " Items";
 		}
 		/// <summary>
 		/// Sets the document that this object belongs
@@ -1073,8 +1073,8 @@ namespace MiviTro.Professional.vdCollections
 		{
 			base.SetDocument(document, isDocumentUnregister);
 			// The loop goes by index over a count taken once, rather than through the enumerator.
-			int num = this.Count;
-			for (int i = 0; i < num; i++)
+			int styleCount = this.Count;
+			for (int i = 0; i < styleCount; i++)
 			{
 				this[i].SetDocument(document, isDocumentUnregister);
 			}
@@ -1114,17 +1114,17 @@ namespace MiviTro.Professional.vdCollections
 			// GetUnUsedTables fills the args with the text styles not referenced anywhere. Each
 			// one is deleted without a further usage check, and the count of deleted styles is
 			// returned. This needs Document to be set.
-			int num = 0;
+			int purgedCount = 0;
 			vdPrimaries.vdTableDependeciesArgs tableDependenciesArgs = new vdPrimaries.vdTableDependeciesArgs(null, vdPrimaries.vdTableDependeciesArgs.TableTypes.TextStyles);
 			Document.GetUnUsedTables(tableDependenciesArgs);
 			foreach (vdPrimaries.vdTextstyle item in tableDependenciesArgs.TextStyles)
 			{
 				item.InternalDeleteNoCheck();
-				num++;
+				purgedCount++;
 			}
 			// The args are disposed only after the loop has finished reading its TextStyles list.
 			tableDependenciesArgs.Dispose();
-			return num;
+			return purgedCount;
 		}
 
 		/// <summary>
@@ -1407,12 +1407,12 @@ namespace MiviTro.Professional.vdCollections
 			// both dictionaries are cleared of the item before the list removal.
 			if (!this.FindItem(Object)) return false;
 			DictRemove(Object);
-			bool flag = mList.RemoveItem(Object);
-			if (flag && Object.Owner == this)
+			bool styleRemoved = mList.RemoveItem(Object);
+			if (styleRemoved && Object.Owner == this)
 			{
 				Object.InternalSetOwner(null);
 			}
-			return flag;
+			return styleRemoved;
 		}
 		/// <summary>
 		/// Removes the element at the specified index.
