@@ -707,14 +707,14 @@ namespace MiviTro.Professional.vdFigures
                 {
                     vdCircle circ = pEntity as vdCircle;
                     // In ECS the circle's center is the origin, so a fresh zero point is passed as
-                    // the center. num is the number of roots, 0 to 2, and pt2 is used only when
-                    // num > 1.
-                    int num = Globals.IntersectionLC2D(thatStartPoint, thatEndPoint, center, circ.Radius, pt1, pt2);
-                    if (num == 0) return false;
+                    // the center. rootCount is the number of roots, 0 to 2, and pt2 is used only when
+                    // rootCount > 1.
+                    int rootCount = Globals.IntersectionLC2D(thatStartPoint, thatEndPoint, center, circ.Radius, pt1, pt2);
+                    if (rootCount == 0) return false;
                     Globals.getLineZatXY(thatStartPoint,
                                             thatEndPoint,
                                             pt1);
-                    if (num > 1)
+                    if (rootCount > 1)
                         Globals.getLineZatXY(thatStartPoint,
                                             thatEndPoint,
                                             pt2);
@@ -729,7 +729,7 @@ namespace MiviTro.Professional.vdFigures
                         intersectOption == VdConstInters.VdIntExtendThis)
                     {
                         intPoints.Add(WCS1);
-                        if (num > 1)
+                        if (rootCount > 1)
                             intPoints.Add(WCS2);
                         intPoints.RemoveEqualPoints();
                         return true;
@@ -743,7 +743,7 @@ namespace MiviTro.Professional.vdFigures
                             intPoints.Add(WCS1);
                             ptIsInside = true;
                         }
-                        if (num > 1 && Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS2))
+                        if (rootCount > 1 && Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS2))
                         {
                             intPoints.Add(WCS2);
                             ptIsInside = true;
@@ -756,12 +756,12 @@ namespace MiviTro.Professional.vdFigures
                 else if (pEntity is vdArc)
                 {
                     vdArc arc = pEntity as vdArc;
-                    int num = Globals.IntersectionLC2D(thatStartPoint, thatEndPoint, center, arc.Radius, pt1, pt2);
-                    if (num == 0) return false;
+                    int rootCount = Globals.IntersectionLC2D(thatStartPoint, thatEndPoint, center, arc.Radius, pt1, pt2);
+                    if (rootCount == 0) return false;
                     Globals.getLineZatXY(thatStartPoint,
                                            thatEndPoint,
                                            pt1);
-                    if (num > 1)
+                    if (rootCount > 1)
                         Globals.getLineZatXY(thatStartPoint,
                                             thatEndPoint,
                                             pt2);
@@ -772,7 +772,7 @@ namespace MiviTro.Professional.vdFigures
                     if (intersectOption == VdConstInters.VdIntExtendBoth)
                     {
                         intPoints.Add(WCS1);
-                        if (num > 1)
+                        if (rootCount > 1)
                             intPoints.Add(WCS2);
                         intPoints.RemoveEqualPoints();
                         return true;
@@ -784,7 +784,7 @@ namespace MiviTro.Professional.vdFigures
                             intPoints.Add(WCS1);
                             ptIsInside = true;
                         }
-                        if (num > 1 && Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS2))
+                        if (rootCount > 1 && Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS2))
                         {
                             intPoints.Add(WCS2);
                             ptIsInside = true;
@@ -801,7 +801,7 @@ namespace MiviTro.Professional.vdFigures
                             intPoints.Add(WCS1);
                             ptIsInside = true;
                         }
-                        if (num > 1 && Globals.PointOnArc(center, arc.Radius, arc.StartAngle, arc.EndAngle, pt2))
+                        if (rootCount > 1 && Globals.PointOnArc(center, arc.Radius, arc.StartAngle, arc.EndAngle, pt2))
                         {
                             intPoints.Add(WCS2);
                             ptIsInside = true;
@@ -816,7 +816,7 @@ namespace MiviTro.Professional.vdFigures
                             intPoints.Add(WCS1);
                             ptIsInside = true;
                         }
-                        if (num > 1 &&
+                        if (rootCount > 1 &&
                             Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS2) &&
                             Globals.PointOnArc(center, arc.Radius, arc.StartAngle, arc.EndAngle, pt2))
                         {
@@ -832,16 +832,16 @@ namespace MiviTro.Professional.vdFigures
                 else if (pEntity is vdEllipse)
                 {
                     vdEllipse el = pEntity as vdEllipse;
-                    int num = Globals.IntersectionLE2D(thatStartPoint,
+                    int rootCount = Globals.IntersectionLE2D(thatStartPoint,
                                                        thatEndPoint,
                                                        el.MajorLength,
                                                        el.MinorLength,
                                                        pt1, pt2);
-                    if (num == 0) return false;
+                    if (rootCount == 0) return false;
                     Globals.getLineZatXY(thatStartPoint,
                                            thatEndPoint,
                                            pt1);
-                    if (num > 1)
+                    if (rootCount > 1)
                         Globals.getLineZatXY(thatStartPoint,
                                             thatEndPoint,
                                             pt2);
@@ -852,7 +852,7 @@ namespace MiviTro.Professional.vdFigures
                     if (intersectOption == VdConstInters.VdIntExtendBoth)
                     {
                         intPoints.Add(WCS1);
-                        if (num > 1)
+                        if (rootCount > 1)
                             intPoints.Add(WCS2);
                         intPoints.RemoveEqualPoints();
                         return true;
@@ -864,7 +864,7 @@ namespace MiviTro.Professional.vdFigures
                             intPoints.Add(WCS1);
                             ptIsInside = true;
                         }
-                        if (num > 1 && Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS2))
+                        if (rootCount > 1 && Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS2))
                         {
                             intPoints.Add(WCS2);
                             ptIsInside = true;
@@ -879,7 +879,7 @@ namespace MiviTro.Professional.vdFigures
                             intPoints.Add(WCS1);
                             ptIsInside = true;
                         }
-                        if (num > 1 && Globals.PointOnEllipticArc(el.MajorLength, el.MinorLength, el.StartAngle, el.EndAngle, pt2))
+                        if (rootCount > 1 && Globals.PointOnEllipticArc(el.MajorLength, el.MinorLength, el.StartAngle, el.EndAngle, pt2))
                         {
                             intPoints.Add(WCS2);
                             ptIsInside = true;
@@ -895,7 +895,7 @@ namespace MiviTro.Professional.vdFigures
                             intPoints.Add(WCS1);
                             ptIsInside = true;
                         }
-                        if (num > 1 &&
+                        if (rootCount > 1 &&
                             Globals.PointOnLine3d(this.StartPoint, this.EndPoint, WCS2) &&
                             Globals.PointOnEllipticArc(el.MajorLength, el.MinorLength, el.StartAngle, el.EndAngle, pt2))
                         {
