@@ -63,7 +63,7 @@ namespace MiviTro.Professional.vdObjects
         this.ColorSelected(colorIndex);
     }
     private System.ComponentModel.Container components = null;
-    private bool flag;
+    private bool refreshingControls;
 
     public vdColorSelectionControl()
       : this(null, null, false, false)
@@ -285,10 +285,10 @@ namespace MiviTro.Professional.vdObjects
 
     void HSLpalette_OnColorChange(Color col)
     {
-      // flag stays set while the spinners and RGB text are refreshed, so their ValueChanged and
+      // refreshingControls stays set while the spinners and RGB text are refreshed, so their ValueChanged and
       // TextChanged handlers return early instead of pushing the same color back into the HSL
       // control and mcolor.
-      flag = true;
+      refreshingControls = true;
       nHue.Value = (decimal)HSLpalette.Hue;
       nSat.Value = (decimal)HSLpalette.Saturation;
       nLum.Value = (decimal)HSLpalette.Luminance;
@@ -300,7 +300,7 @@ namespace MiviTro.Professional.vdObjects
                                     HSLpalette.CurentColor.B);
       mcolor.FromSystemColor(HSLpalette.CurentColor);
       Alpha = (byte)nAlpha.Value;
-      flag = false;
+      refreshingControls = false;
     }
     private void SetLabelColorIndex(System.Windows.Forms.Control label, int colorindex, bool asrgb = false)
     {
@@ -452,11 +452,11 @@ namespace MiviTro.Professional.vdObjects
         {
           Pallete.mSelIndex = index;
         }
-        // flag suppresses labelIndex1_TextChanged here, so writing the index into the text box
+        // refreshingControls suppresses labelIndex1_TextChanged here, so writing the index into the text box
         // does not run FixMcolor and reparse the color just shown.
-        flag = true;
+        refreshingControls = true;
         SetLabelColorIndex(labelIndex1, mcolor.ColorIndex, false);
-        flag = false;
+        refreshingControls = false;
       }
 
 
@@ -967,10 +967,10 @@ namespace MiviTro.Professional.vdObjects
           this.SelectColor(mcolor, false);
           break;
         case 1:
-          // flag suppresses the spinner and RGB text handlers while the True Color page is loaded
+          // refreshingControls suppresses the spinner and RGB text handlers while the True Color page is loaded
           // from mcolor; without it, each spinner assignment would write a partly updated color
           // back into mcolor.
-          flag = true;
+          refreshingControls = true;
 
           HSLpalette.SelectFromColor(mcolor.SystemColor);
           nHue.Value = (decimal)HSLpalette.Hue;
@@ -983,7 +983,7 @@ namespace MiviTro.Professional.vdObjects
                                       HSLpalette.CurentColor.R,
                                       HSLpalette.CurentColor.G,
                                       HSLpalette.CurentColor.B);
-          flag = false;
+          refreshingControls = false;
           break;
       }
     }
@@ -992,7 +992,7 @@ namespace MiviTro.Professional.vdObjects
 
     private void nHue_ValueChanged(object sender, System.EventArgs e)
     {
-      if (flag) return;
+      if (refreshingControls) return;
       HSLpalette.Hue = (int)nHue.Value;
       labelColor.BackColor = HSLpalette.CurentColor;
       mcolor.FromSystemColor(HSLpalette.CurentColor);
@@ -1000,7 +1000,7 @@ namespace MiviTro.Professional.vdObjects
 
     private void nSat_ValueChanged(object sender, System.EventArgs e)
     {
-      if (flag) return;
+      if (refreshingControls) return;
       HSLpalette.Saturation = (int)nSat.Value;
       labelColor.BackColor = HSLpalette.CurentColor;
       mcolor.FromSystemColor(HSLpalette.CurentColor);
@@ -1008,7 +1008,7 @@ namespace MiviTro.Professional.vdObjects
 
     private void nLum_ValueChanged(object sender, System.EventArgs e)
     {
-      if (flag) return;
+      if (refreshingControls) return;
       HSLpalette.Luminance = (int)nLum.Value;
       labelColor.BackColor = HSLpalette.CurentColor;
       mcolor.FromSystemColor(HSLpalette.CurentColor);
@@ -1106,13 +1106,13 @@ namespace MiviTro.Professional.vdObjects
     }
     private void labelIndex1_TextChanged(object sender, EventArgs e)
     {
-      if (flag) return;
+      if (refreshingControls) return;
       FixMcolor();
     }
 
     private void nAlpha_ValueChanged(object sender, EventArgs e)
     {
-      if (flag) return;
+      if (refreshingControls) return;
       // The color is written again before the alpha so that mcolor is a true color even when the
       // user touches only the transparency.
       mcolor.FromSystemColor(HSLpalette.CurentColor);
@@ -1123,7 +1123,7 @@ namespace MiviTro.Professional.vdObjects
     /// <summary>
     /// This accepts exactly three comma-separated integers from 0 to 255, for example "255,128,0",
     /// and returns false without changing anything on any other input. The spinners are set while
-    /// flag may be false, so their handlers also run.
+    /// refreshingControls may be false, so their handlers also run.
     /// </summary>
     private bool ParseRGBColor()
     {
@@ -1154,7 +1154,7 @@ namespace MiviTro.Professional.vdObjects
     }
     private void textRGB_TextChanged(object sender, EventArgs e)
     {
-      if (flag) return;
+      if (refreshingControls) return;
       ParseRGBColor();
     }
 
