@@ -334,13 +334,13 @@ namespace MiviTro.Professional.vdCollections
         /// </summary>
         public string getUniqueTableName(string prefix)
         {
-            string str = Guid.NewGuid().ToString();
-            int num = 0;
+            string guidText = Guid.NewGuid().ToString();
+            int nameCounter = 0;
             string name;
             do
             {
-                num++;
-                name = prefix + num.ToString() + "_" + str;
+                nameCounter++;
+                name = prefix + nameCounter.ToString() + "_" + guidText;
             }
             while (this.FindName(name) != null);
             return name;
@@ -493,7 +493,7 @@ namespace MiviTro.Professional.vdCollections
 
         public int Purge()
         {
-            int num = 0;
+            int purgedCount = 0;
             vdTableDependeciesArgs tableDependeciesArgs = new vdTableDependeciesArgs(null, vdTableDependeciesArgs.TableTypes.DimStyles);
             // Document is used without a null check, so Purge requires the collection to be
             // attached to a document. Returns the number of styles deleted.
@@ -501,10 +501,10 @@ namespace MiviTro.Professional.vdCollections
             foreach (vdPrimary current in tableDependeciesArgs.DimStyles)
             {
                 current.InternalDeleteNoCheck();
-                num++;
+                purgedCount++;
             }
             tableDependeciesArgs.Dispose();
-            return num;
+            return purgedCount;
         }
 
         public bool RemoveItem(MiviTro.Professional.vdPrimaries.vdDimstyle Object)
@@ -514,14 +514,14 @@ namespace MiviTro.Professional.vdCollections
                 return false;
             }
             this.DictRemove(Object);
-            bool flag = this.mList.RemoveItem(Object);
+            bool styleRemoved = this.mList.RemoveItem(Object);
             // Ownership is only cleared when this collection is the owner, so a style owned
             // elsewhere keeps its owner.
-            if (flag && object.ReferenceEquals(Object.Owner, this))
+            if (styleRemoved && object.ReferenceEquals(Object.Owner, this))
             {
                 Object.InternalSetOwner(null);
             }
-            return flag;
+            return styleRemoved;
         }
 
         public bool RemoveItem(object item)
@@ -591,15 +591,15 @@ namespace MiviTro.Professional.vdCollections
 
         public override string ToString()
         {
-            int num = 0;
+            int shownCount = 0;
             foreach (MiviTro.Professional.vdPrimaries.vdDimstyle current in this)
             {
                 if (current.VisibleOnForms && !current.Deleted)
                 {
-                    num++;
+                    shownCount++;
                 }
             }
-            return (num.ToString() + " Items");
+            return (shownCount.ToString() + " Items");
         }
 
         public void InitDefaults(MiviTro.Professional.vdObjects.vdDocument document)

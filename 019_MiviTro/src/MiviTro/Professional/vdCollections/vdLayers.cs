@@ -144,20 +144,20 @@ namespace MiviTro.Professional.vdCollections
 		/// </summary>
 		public System.Array GetNotDeletedItemsAndVisibleOnForms()
 		{
-			int num = 0;
+			int visibleCount = 0;
 			foreach(vdLayer el in this)
 			{
 				if(!el.Deleted && el.VisibleOnForms)
-					num++;
+					visibleCount++;
 			}
-			System.Array items = System.Array.CreateInstance(typeof(vdLayer), num);
-			num = 0;
+			System.Array items = System.Array.CreateInstance(typeof(vdLayer), visibleCount);
+			visibleCount = 0;
 			foreach(vdLayer el in this)
 			{
 				if(!el.Deleted && el.VisibleOnForms)
 				{
-					items.SetValue(el, num);
-					num++;
+					items.SetValue(el, visibleCount);
+					visibleCount++;
 				}
 			}
 			System.Array.Sort(items);
@@ -169,20 +169,20 @@ namespace MiviTro.Professional.vdCollections
 		/// </summary>
 		public System.Array GetNotDeletedItems()
 		{
-			int num = 0;
+			int liveCount = 0;
 			foreach(vdLayer el in this)
 			{
 				if(!el.Deleted)
-					num++;
+					liveCount++;
 			}
-			System.Array items = System.Array.CreateInstance(typeof(vdLayer), num);
-			num = 0;
+			System.Array items = System.Array.CreateInstance(typeof(vdLayer), liveCount);
+			liveCount = 0;
 			foreach(vdLayer el in this)
 			{
 				if(!el.Deleted)
 				{
-					items.SetValue(el, num);
-					num++;
+					items.SetValue(el, liveCount);
+					liveCount++;
 				}
 			}
 			return items;
@@ -287,7 +287,7 @@ namespace MiviTro.Professional.vdCollections
 		/// </summary>
 		public int Purge() 
 		{
-			int num = 0;
+			int purgedCount = 0;
 
 			MiviTro.Professional.vdPrimaries.vdTableDependeciesArgs arg = new MiviTro.Professional.vdPrimaries.vdTableDependeciesArgs(null, MiviTro.Professional.vdPrimaries.vdTableDependeciesArgs.TableTypes.Layers);
 			Document.GetUnUsedTables(arg);
@@ -295,13 +295,13 @@ namespace MiviTro.Professional.vdCollections
 			foreach (vdObjects.vdPrimary tbl in arg.Layers)
 			{
 				tbl.InternalDeleteNoCheck();
-				num++;
+				purgedCount++;
 			}
 			
 			// The args object is disposed only after the loop has finished with arg.Layers.
 			arg.Dispose();
 
-			return num;
+			return purgedCount;
 		}
 
 		/// <summary>
