@@ -188,33 +188,33 @@ namespace MiviTro.Professional.vdCollections
 	  {
       // The first pass only counts items not marked Deleted, so the array can be created at its
       // exact size. The second pass fills it in collection order.
-      int num = 0;
+      int liveCount = 0;
       foreach (vdAttrib item in this)
       {
         if (!item.Deleted)
-          num++;
+          liveCount++;
       }
-      Array ar = Array.CreateInstance(typeof(vdAttrib), num);
-      num = 0;
+      Array ar = Array.CreateInstance(typeof(vdAttrib), liveCount);
+      liveCount = 0;
       foreach (vdAttrib item in this)
       {
         if (!item.Deleted)
         {
-          ar.SetValue(item, num);
-          num++;
+          ar.SetValue(item, liveCount);
+          liveCount++;
         }
       }
       return ar;
 	  }
     public override string ToString()
     {
-      int num = 0;
+      int shownCount = 0;
       foreach (vdPrimary item in this)
       {
         if (!item.Deleted)
-          num++;
+          shownCount++;
       }
-      return num.ToString()+" Items";
+      return shownCount.ToString()+" Items";
     }
     /// <summary>
     /// The base object is moved to the document first, then every attribute follows it, so items
