@@ -112,8 +112,8 @@ namespace MiviTro.Professional.vdObjects
             {
                 // Only the overlapping entries are copied, so the palette's length never changes
                 // here.
-                int num = Math.Min(this.Count, obj.Count);
-                for (int i = 0; i < num; i++)
+                int sharedCount = Math.Min(this.Count, obj.Count);
+                for (int i = 0; i < sharedCount; i++)
                 {
                     this[i].CopyFrom(obj[i]);
                 }
@@ -235,13 +235,13 @@ namespace MiviTro.Professional.vdObjects
             // background.
             if (this.Count >= 7)
             {
-                double num = vdRender.ColorDistance(this.mBackground, Color.White);
-                double num2 = vdRender.ColorDistance(this.mBackground, Color.Black);
+                double whiteDistance = vdRender.ColorDistance(this.mBackground, Color.White);
+                double blackDistance = vdRender.ColorDistance(this.mBackground, Color.Black);
                 if (vdRender.ColorDistance(this.mBackground, this.m_items[6].AsSystemColor()) < 35.0)
                 {
                     // If the foreground is within 35 of the background, the foreground is switched
                     // to whichever of white or black is farther from the background.
-                    this.m_items[6].FromSystemColor((num > num2) ? Color.White : Color.Black);
+                    this.m_items[6].FromSystemColor((whiteDistance > blackDistance) ? Color.White : Color.Black);
                 }
             }
         }
@@ -255,11 +255,11 @@ namespace MiviTro.Professional.vdObjects
                 // Item 6 is overwritten directly here, without undo history or events. Only the
                 // background is adjusted for contrast.
                 this.m_items[6].FromSystemColor(color);
-                double num = vdRender.ColorDistance(color, Color.White);
-                double num2 = vdRender.ColorDistance(color, Color.Black);
+                double distToWhite = vdRender.ColorDistance(color, Color.White);
+                double distToBlack = vdRender.ColorDistance(color, Color.Black);
                 if (vdRender.ColorDistance(color, this.mBackground) < 35.0)
                 {
-                    this.mBackground = (num > num2) ? Color.White : Color.Black;
+                    this.mBackground = (distToWhite > distToBlack) ? Color.White : Color.Black;
                 }
             }
         }
