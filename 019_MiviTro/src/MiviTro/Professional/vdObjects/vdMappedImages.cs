@@ -159,15 +159,15 @@ namespace MiviTro.Professional.vdObjects
             base.Serialize(serializer);
             // The count written must equal the number of "_Item" entries that follow, so deleted
             // items are left out of both.
-            int num = 0;
+            int liveCount = 0;
             foreach (vdMappedImage image in this)
             {
                 if (!image.Deleted)
                 {
-                    num++;
+                    liveCount++;
                 }
             }
-            serializer.Serialize(num, "_Count");
+            serializer.Serialize(liveCount, "_Count");
             foreach (vdMappedImage image2 in this)
             {
                 if (!image2.Deleted)
@@ -192,15 +192,15 @@ namespace MiviTro.Professional.vdObjects
 
         public override string ToString()
         {
-            int num = 0;
+            int shownCount = 0;
             foreach (vdMappedImage image in this)
             {
                 if (!image.Deleted)
                 {
-                    num++;
+                    shownCount++;
                 }
             }
-            return (num.ToString() + " Items");
+            return (shownCount.ToString() + " Items");
         }
 
         public void Transformby(Matrix mat)
