@@ -873,13 +873,13 @@ namespace MiviTro.Professional.vdCollections
             // written, so "_Count" matches the number of "_Item" entries.
             if (!mBounds.IsEmpty)
                 serializer.Serialize(mBounds, "Extents");
-            int num = 0;
+            int liveCount = 0;
             foreach (vdFigure fig in this)
             {
                 if (!fig.Deleted)
-                    num++;
+                    liveCount++;
             }
-            serializer.Serialize(num, "_Count");
+            serializer.Serialize(liveCount, "_Count");
             foreach (vdPrimary fig in this)
             {
                 if (!fig.Deleted)
