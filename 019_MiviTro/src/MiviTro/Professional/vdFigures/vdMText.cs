@@ -1048,7 +1048,7 @@ namespace MiviTro.Professional.vdFigures
                 double upostiriksi = 0.0;
                 double tmpspace = 0.0;
                 double height = 0.0;
-                bool flag;
+                bool endsWithSpace;
                 string textstring = "";
                 int i = 1;
                 int movetabs = 0;
@@ -1098,7 +1098,7 @@ namespace MiviTro.Professional.vdFigures
                                 textstring = textstring.TrimStart('I');
                             }
                             thistext.InsertionPoint.x = Sumwidth;
-                            flag = textstring.EndsWith(" ");
+                            endsWithSpace = textstring.EndsWith(" ");
                             if (thistext.TextString != "")
                             {
                                 // The last measured text is measured without trailing blanks, so
@@ -1115,7 +1115,7 @@ namespace MiviTro.Professional.vdFigures
                                     // the first character of the next text and then subtracts that
                                     // character's width. The result keeps the real gap the font
                                     // puts between the space and the next glyph.
-                                    if (flag)
+                                    if (endsWithSpace)
                                     {
                                         vdText nextTxt = null;
                                         double txtw = 0;
@@ -4656,12 +4656,12 @@ namespace MiviTro.Professional.vdFigures
             /// </summary>
             internal override bool PushAlignMatrix(vdRender render)
             {
-                vdRender.MatrixPushFlag flag = vdRender.MatrixPushFlag.None;
+                vdRender.MatrixPushFlag pushFlags = vdRender.MatrixPushFlag.None;
                 if (this.AlignToView)
-                    flag |= vdRender.MatrixPushFlag.AlignToView;
+                    pushFlags |= vdRender.MatrixPushFlag.AlignToView;
                 if (!render.GlobalProperties.StrechText)
-                    flag |= vdRender.MatrixPushFlag.SupportNoStrechText;
-                return render.PushAlignToView(flag, this.InsertionPoint, ExtrusionVector, this.AlignToViewSize, this.TextBox.Height, this.Rotation);
+                    pushFlags |= vdRender.MatrixPushFlag.SupportNoStrechText;
+                return render.PushAlignToView(pushFlags, this.InsertionPoint, ExtrusionVector, this.AlignToViewSize, this.TextBox.Height, this.Rotation);
             }
 
             /// <summary>
