@@ -419,12 +419,12 @@ namespace MiviTro.Professional.vdCollections
 			// An item not found by Id returns false without changing anything.
 			if (!FindItem(Object)) return false;
 			mdictionary.Remove(Object.Id);
-			bool b=mList.RemoveItem(Object);
+			bool attribRemoved=mList.RemoveItem(Object);
 			// Ownership is cleared only if this collection was the owner and the list removal
 			// succeeded.
-			if (b && Object.Owner == this)
+			if (attribRemoved && Object.Owner == this)
 			  Object.InternalSetOwner(null);
-			return b;
+			return attribRemoved;
 		}
 		#endregion
 		#region RemoveAt
