@@ -320,15 +320,15 @@ namespace MiviTro.Professional.vdCollections
 		public override void Serialize(Serializer serializer)
 		{
 			base.Serialize (serializer);
-			int num=0;
+			int liveCount=0;
 			// Deleted filters are left out of both the count and the items, so "_Count" matches
 			// the number of "_Item" entries written.
 			foreach(vdLayersFilter el in this)
 			{
 				if(!el.Deleted)
-                    num++;
+                    liveCount++;
 			}
-			serializer.Serialize(num, "_Count");
+			serializer.Serialize(liveCount, "_Count");
 			foreach(vdLayersFilter el in this)
 			{
 				if(!el.Deleted)
