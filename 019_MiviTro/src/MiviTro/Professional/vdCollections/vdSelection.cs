@@ -523,7 +523,7 @@ namespace MiviTro.Professional.vdCollections
             if (!FindItem(Object)) return false;
 
             this.mdictionary.Remove(Object.Id);
-            bool b = this.mList.RemoveItem(Object);
+            bool figureRemoved = this.mList.RemoveItem(Object);
 
             vdSelection group = this;
             // Group detach comes after the figure leaves both lists, mirroring the order used when
@@ -532,7 +532,7 @@ namespace MiviTro.Professional.vdCollections
                 Object.RemoveGroupEntities(ref group);
 
             RaiseOnRemoveItem(Object);
-            return b;
+            return figureRemoved;
         }
         /// <summary>
         /// Removes the element at the specified index position
