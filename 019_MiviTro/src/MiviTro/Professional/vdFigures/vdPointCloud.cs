@@ -1335,9 +1335,9 @@ namespace MiviTro.Professional.vdFigures
 
             protected void DrawSelection(ActionWrapperRender render)
             {
-                bool flag = render.Started;
+                bool wasStarted = render.Started;
                 bool old = render.SetScreenMode(true);
-                if (!flag)
+                if (!wasStarted)
                     render.StartDraw(true);
                 if (render.Started)
                 {
@@ -1349,7 +1349,7 @@ namespace MiviTro.Professional.vdFigures
                     catch { }
                     render.PopHighLightFilter();
 
-                    if (!flag)
+                    if (!wasStarted)
                         render.EndDraw();
                 }
                 render.SetScreenMode(old);
