@@ -1394,13 +1394,13 @@ namespace MiviTro.Professional.vdFigures
 
             base.Transformby(mat);
 
-            bool flag = MirrorText;
+            bool mirrorTextOn = MirrorText;
             double zangle = ecsmatrixProperties.Zangle;
 
             // Nothing more is done when the matrix does not mirror.
             if (!mat.Properties.isMirrorAngles())
             { }
-            else if (flag)
+            else if (mirrorTextOn)
             {
                 VdConstTextstyleFlag flaggy = this.Flag;
                 // A mirror across the text direction toggles BACKWARD.
