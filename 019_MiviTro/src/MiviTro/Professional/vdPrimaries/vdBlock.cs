@@ -541,7 +541,7 @@ namespace MiviTro.Professional.vdPrimaries
 				if (!IsXref) return null;
 				if (Document == null) return null;
 				if (Deleted) return null;
-				int num = vdFileProperties.mDefaultPDFPage;
+				int savedDefaultPdfPage = vdFileProperties.mDefaultPDFPage;
 				if (this.XPropertiesRef != null)
 				{
 					vdXProperty pg = this.XPropertiesRef.FindName("PDFPAGE");
@@ -558,7 +558,7 @@ namespace MiviTro.Professional.vdPrimaries
 				vdDocument doc_ = Document.ExternalReferences.Add(mXrefpath, this.IsXrefUnloaded);
 				// Restore the shared default page even when the load returned null, so one block's
 				// page setting cannot leak into later loads.
-				vdFileProperties.mDefaultPDFPage = num;
+				vdFileProperties.mDefaultPDFPage = savedDefaultPdfPage;
 				if (doc_ == null) return null;
 				if (doc_.mIsXrefFileNotFound) return null;
 				return doc_;
