@@ -512,12 +512,12 @@ namespace MiviTro.Professional.vdPrimaries
 			}
 			set
 			{
-				int num = value;
+				int viewportId = value;
 				// Negative ids wrap around, so Ctrl+Tab from viewport 0 in a three-viewport style
 				// gives -1 + 3 = 2. Larger values wrap by the modulo, for example 3 % 3 = 0.
-				while (num < 0)
-					num += NumViewPorts;
-				this.ActiveViewPort = this[num % NumViewPorts];
+				while (viewportId < 0)
+					viewportId += NumViewPorts;
+				this.ActiveViewPort = this[viewportId % NumViewPorts];
 			}
 		}
 		/// <summary>
