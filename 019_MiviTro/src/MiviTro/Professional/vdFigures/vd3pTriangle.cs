@@ -871,7 +871,7 @@ namespace MiviTro.Professional.vdFigures
 				// The slice normal is the segment direction turned by about 90 degrees, with the
 				// sign from dir. It therefore points to the side opposite the kept side, which the
 				// slice treats as the side to cut away.
-				gPoint pt1=gPoint.Polar(vlist[i], angle-dir*1.5707963267948, 1);
+				gPoint pt1=gPoint.Polar(vlist[i], angle-dir*Globals.HALF_PI, 1);
 				Vector v1=new Vector(vlist[i], pt1);
 
 				Slice(ref triangles, vlist[i], vlist[i+1], v1, CreateCoverFaces, CreatedFacesEdgesVisibility, ref tmplCoverTriangles, KeepFacesVisibility);
