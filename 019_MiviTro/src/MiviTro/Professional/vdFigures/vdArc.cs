@@ -546,7 +546,7 @@ namespace MiviTro.Professional.vdFigures
          Matrix invecs = ecs.GetInvertion();
          gPoint start = invecs.Transform(pointOnCurve);
          gPoint center = invecs.Transform(Center);
-         Vector tangent = new Vector(start, gPoint.Polar(start, start.GetAngle(center) - 1.5707963267948, 1.0));
+         Vector tangent = new Vector(start, gPoint.Polar(start, start.GetAngle(center) - Globals.HALF_PI, 1.0));
          ecs.TransformVector(tangent,true);
          return tangent;
       }
@@ -1026,9 +1026,9 @@ namespace MiviTro.Professional.vdFigures
              {
                 gPoint CENTER = new gPoint();
                 gPoint p = gPoint.Polar(CENTER, 0, Radius);
-                gPoint p1 = gPoint.Polar(CENTER, 1.5707963267948, Radius);
-                gPoint p2 = gPoint.Polar(CENTER, 3.1415926535898, Radius);
-                gPoint p3 = gPoint.Polar(CENTER, 4.7123889803844, Radius);
+                gPoint p1 = gPoint.Polar(CENTER, Globals.HALF_PI, Radius);
+                gPoint p2 = gPoint.Polar(CENTER, Globals.PI, Radius);
+                gPoint p3 = gPoint.Polar(CENTER, Globals.VD_270PI, Radius);
                 if (Globals.PointOnArc(CENTER, Radius, StartAngle, EndAngle, p))
                 {
                    osnaps.AddItem(new OsnapPoint(p, mode, object2viewcs, ECSMatrix, OsnapPoint.PointCoordSystem.ECS, this, osnaps.RenderingObject as IvdRenderViewProperties));
