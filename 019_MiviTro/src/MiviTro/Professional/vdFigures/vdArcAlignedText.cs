@@ -1063,8 +1063,8 @@ namespace MiviTro.Professional.vdFigures
                 if (mat.Properties.isMirrorAngles())
                 {
                     double a = this.StartAngle;
-                    this.StartAngle = (6.2831853071796 - this.EndAngle);
-                    this.EndAngle = (6.2831853071796 - a);
+                    this.StartAngle = (Globals.VD_TWOPI - this.EndAngle);
+                    this.EndAngle = (Globals.VD_TWOPI - a);
                 }
                 this.StartAngle += matRotations.Zangle;
                 this.EndAngle += matRotations.Zangle;
@@ -1273,8 +1273,8 @@ namespace MiviTro.Professional.vdFigures
                          // widened to 2*PI.
                          if (totalAngle == 0)
                          {
-                             endAngle = startAngle + 6.2831853071796;
-                             totalAngle = 6.2831853071796;
+                             endAngle = startAngle + Globals.VD_TWOPI;
+                             totalAngle = Globals.VD_TWOPI;
                          }
                          // Moves half the text's angular width counter-clockwise from the middle,
                          // so the clockwise walk in the loop centres the text on the arc.
@@ -1295,8 +1295,8 @@ namespace MiviTro.Professional.vdFigures
                          // circle.
                          if (totalAngle == 0)
                          {
-                             endAngle = startAngle + 6.2831853071796;
-                             totalAngle = 6.2831853071796;
+                             endAngle = startAngle + Globals.VD_TWOPI;
+                             totalAngle = Globals.VD_TWOPI;
                          }
                          // A single character goes to the middle of the span. With n characters
                          // there are n-1 equal gaps. For example, a span of 1.2 rad with 4 letters
@@ -1373,14 +1373,14 @@ namespace MiviTro.Professional.vdFigures
                          itext.InsertionPoint = gPoint.Polar(Origin, totalAngle, Radius + mArcOffset);
                          // Above the arc the text baseline runs tangent to the arc with the tops
                          // pointing outward, which is 90 degrees less than the radial angle.
-                         itext.Rotation = totalAngle - 1.5707963267948;
+                         itext.Rotation = totalAngle - Globals.HALF_PI;
                          itext.VerJustify = VdConstVerJust.VdTextVerBaseLine;
                          break;
                      default:
                          // Below the arc the baseline sits inside the radius and is turned by 90
                          // degrees the other way, so the letters face the centre.
                          itext.InsertionPoint = gPoint.Polar(Origin, totalAngle, Radius - mArcOffset);
-                         itext.Rotation = totalAngle + 1.5707963267948;
+                         itext.Rotation = totalAngle + Globals.HALF_PI;
                          itext.VerJustify = VdConstVerJust.VdTextVerBaseLine;
                          break;
                  }
