@@ -384,7 +384,7 @@ namespace MiviTro.Professional.vdFigures
 				// a quarter turn from it.
 				double estimatedRotation = curvepoints[0].GetAngle(curvepoints.Last());
 				Matrix t1 = new Matrix();
-				t1.SetFrom(curvepoints[0],new Vector(estimatedRotation),new Vector(estimatedRotation+1.5707963267948));
+				t1.SetFrom(curvepoints[0],new Vector(estimatedRotation),new Vector(estimatedRotation+Globals.HALF_PI));
 				t1.Transform(curvepoints);
 
 				//transforming the polyline to estimated zero rotation, to find the max y value
@@ -411,7 +411,7 @@ namespace MiviTro.Professional.vdFigures
 					t1.TransformVector(prev2next,true);
 					
 					double transformedrot =  Globals.FixAngle(prev2next.Angle2DDirection()*-1);
-					if (transformedrot<3.1415926535898) 
+					if (transformedrot<Globals.PI) 
 					{
 						x_offset = Math.Sin(transformedrot) * this.Height;
 					}
