@@ -418,7 +418,7 @@ namespace MiviTro.Professional.vdFigures
                 }
                 // The segment count depends only on the base radius, so a helix whose top radius
                 // is much larger is sampled at the base's density.
-                ArcSegments = Globals.getArcNumSegments(curveResolution, pixelSize, mBaseRadius, 6.2831853071796);
+                ArcSegments = Globals.getArcNumSegments(curveResolution, pixelSize, mBaseRadius, Globals.VD_TWOPI);
             }
             // Turns is truncated and one is added, so a partial turn still gets a full set of
             // segments. For 8 segments and 2.5 turns this gives 8 × 3 = 24 segments.
