@@ -256,7 +256,7 @@ namespace MiviTro.Professional.vdFigures
             // The new base point is moved at right angles to the direction: angle plus about pi/2.
             // For direction (1,0,0) and offset 5, base (0,0,0) becomes (0,5,0). A negative
             // distance moves it to the other side.
-            infline.BasePoint = BasePoint.Polar(Direction.Angle2DDirection() + 1.5707963267948, offsetDist);
+            infline.BasePoint = BasePoint.Polar(Direction.Angle2DDirection() + Globals.HALF_PI, offsetDist);
             res.AddItem(infline);
 
             return res;
