@@ -951,9 +951,9 @@ namespace MiviTro.Professional.vdFigures
                     // in world units along the rotated axes, without dividing by the scale as the
                     // entity offset does.
                     gPoint movPm = gPoint.Polar(new gPoint(), Rotation, j * ColumnDist);
-                    // 1.5707963267948 is a quarter turn. Rows therefore step along the insert's
+                    // Globals.HALF_PI is a quarter turn. Rows therefore step along the insert's
                     // rotated Y direction.
-                    movPm = gPoint.Polar(movPm, Rotation + 1.5707963267948, k * RowDist);
+                    movPm = gPoint.Polar(movPm, Rotation + Globals.HALF_PI, k * RowDist);
 
                     Matrix mat = new Matrix();
                     mat.TranslateMatrix(movPm);
@@ -1310,7 +1310,7 @@ namespace MiviTro.Professional.vdFigures
                         for (int k = 0; k < trow; k++)
                         {
                             gPoint movPm = gPoint.Polar(new gPoint(), Rotation, j * ColumnDist);
-                            movPm = gPoint.Polar(movPm, Rotation + 1.5707963267948, k * RowDist);
+                            movPm = gPoint.Polar(movPm, Rotation + Globals.HALF_PI, k * RowDist);
 
                             Matrix mat = new Matrix();
                             mat.TranslateMatrix(movPm);
@@ -1351,7 +1351,7 @@ namespace MiviTro.Professional.vdFigures
                         for (int k = 0; k < trow; k++)
                         {
                             gPoint movPm = gPoint.Polar(new gPoint(), Rotation, j * ColumnDist);
-                            movPm = gPoint.Polar(movPm, Rotation + 1.5707963267948, k * RowDist);
+                            movPm = gPoint.Polar(movPm, Rotation + Globals.HALF_PI, k * RowDist);
 
 
                             Matrix mat = new Matrix();
@@ -1575,7 +1575,7 @@ namespace MiviTro.Professional.vdFigures
                             // quarter turn added to Rotation, along the rotated Y axis. This keeps
                             // the opposite corner in place while the scale changes.
                             if (chgscalex && ConstantX != 0) newinspoint = newinspoint.Polar(Rotation, (dx) / ConstantX);
-                            if (CNewScales && ConstantY != 0) newinspoint = newinspoint.Polar(Rotation + 1.5707963267948, (dy) / ConstantY);
+                            if (CNewScales && ConstantY != 0) newinspoint = newinspoint.Polar(Rotation + Globals.HALF_PI, (dy) / ConstantY);
                         }
                         else if (index == 2)
                         {
@@ -1605,7 +1605,7 @@ namespace MiviTro.Professional.vdFigures
                             }
 
                             if (chgscalex && ConstantX != 0) newinspoint = newinspoint.Polar(Rotation, (dx) / ConstantX);
-                            if (CNewScales && ConstantY != 0) newinspoint = newinspoint.Polar(Rotation + 1.5707963267948, (dy) / ConstantY);
+                            if (CNewScales && ConstantY != 0) newinspoint = newinspoint.Polar(Rotation + Globals.HALF_PI, (dy) / ConstantY);
                         }
                         else if (index == 3)
                         {
@@ -1635,7 +1635,7 @@ namespace MiviTro.Professional.vdFigures
                             }
 
                             if ((chgscalex) && (ConstantX != 0)) newinspoint = newinspoint.Polar(Rotation, (dx) / ConstantX);
-                            if ((CNewScales) && (ConstantY != 0)) newinspoint = newinspoint.Polar(Rotation + 1.5707963267948, (dy) / ConstantY);
+                            if ((CNewScales) && (ConstantY != 0)) newinspoint = newinspoint.Polar(Rotation + Globals.HALF_PI, (dy) / ConstantY);
                         }
                         else if (index == 4)
                         {
@@ -1664,7 +1664,7 @@ namespace MiviTro.Professional.vdFigures
                             }
 
                             if ((chgscalex) && (ConstantX != 0)) newinspoint = newinspoint.Polar(Rotation, (dx) / ConstantX);
-                            if ((CNewScales) && (ConstantY != 0)) newinspoint = newinspoint.Polar(Rotation + 1.5707963267948, (dy) / ConstantY);
+                            if ((CNewScales) && (ConstantY != 0)) newinspoint = newinspoint.Polar(Rotation + Globals.HALF_PI, (dy) / ConstantY);
                         }
                         else if (index == 5)
                         {
@@ -1685,7 +1685,7 @@ namespace MiviTro.Professional.vdFigures
                                 ConstantY = (tGripPointstr[2].y - tGripPointstr[0].y) / (tGripPointstr[2].y - Block.Origin.y);
                             }
 
-                            if ((CNewScales) && (ConstantY != 0)) newinspoint = newinspoint.Polar(Rotation + 1.5707963267948, (dy) / ConstantY);
+                            if ((CNewScales) && (ConstantY != 0)) newinspoint = newinspoint.Polar(Rotation + Globals.HALF_PI, (dy) / ConstantY);
                         }
                         else if (index == 6)
                         {
@@ -1721,7 +1721,7 @@ namespace MiviTro.Professional.vdFigures
                                 ConstantY = (tGripPointstr[2].y - tGripPointstr[0].y) / (Block.Origin.y - tGripPointstr[0].y);
                             }
 
-                            if ((CNewScales) && (ConstantY != 0)) newinspoint = newinspoint.Polar(Rotation + 1.5707963267948, (dy) / ConstantY);
+                            if ((CNewScales) && (ConstantY != 0)) newinspoint = newinspoint.Polar(Rotation + Globals.HALF_PI, (dy) / ConstantY);
                         }
                         else if (index == 8)
                         {
@@ -2305,7 +2305,7 @@ namespace MiviTro.Professional.vdFigures
                                         // Attribute cells are offset in world units along the
                                         // rotated axes, because attributes draw outside the ECS
                                         // matrix.
-                                        movPm = gPoint.Polar(movPm, Rotation + 1.5707963267948, k * RowDist);
+                                        movPm = gPoint.Polar(movPm, Rotation + Globals.HALF_PI, k * RowDist);
                                         if (!movPm.AreEqual(new gPoint(), Globals.DefaultPointEquality))
                                         {
                                             Matrix mat = new Matrix();
