@@ -3805,7 +3805,7 @@ namespace MiviTro.Professional.vdFigures
                                     // the grip lies left of the insertion point, 180° is added so
                                     // the rotation follows the grip.
                                     if (knownPoint.x > gps[gripPointIndex].x)
-                                        angle = MiviTro.Geometry.Globals.FixAngle(angle + 3.1415926535898);
+                                        angle = MiviTro.Geometry.Globals.FixAngle(angle + MiviTro.Geometry.Globals.PI);
                                     this.Rotation += angle;
                                 }
                                 break;
@@ -4413,7 +4413,7 @@ namespace MiviTro.Professional.vdFigures
                 double z = matProps.Zangle;
                 if ((this.Flag & VdConstTextstyleFlag.BACKWARD) == VdConstTextstyleFlag.BACKWARD)
                 {
-                    z = z - 3.1415926535898;
+                    z = z - MiviTro.Geometry.Globals.PI;
                 }
 
                 this.Rotation = MiviTro.Geometry.Globals.FixAngle(z);
@@ -4465,9 +4465,9 @@ namespace MiviTro.Professional.vdFigures
                     else //dont support mirror text
                     if (this.Flag == VdConstTextstyleFlag.LEFTTORIGHT)
                     {
-                        if (matProps.Zangle > 1.5707963267948 && matProps.Zangle < 4.7123889803844)
+                        if (matProps.Zangle > MiviTro.Geometry.Globals.HALF_PI && matProps.Zangle < MiviTro.Geometry.Globals.VD_270PI)
                         {
-                            this.Rotation -= 3.1415926535898;
+                            this.Rotation -= MiviTro.Geometry.Globals.PI;
                             switch (this.HorJustify)
                             {
                                 case VdConstHorJust.VdTextHorLeft:
@@ -4493,16 +4493,16 @@ namespace MiviTro.Professional.vdFigures
                             switch (VerJustify)
                             {
                                 case VdConstVerJust.VdTextVerTop:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + 1.5707963267948, Height);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + MiviTro.Geometry.Globals.HALF_PI, Height);
                                     break;
                                 case VdConstVerJust.VdTextVerCen:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + 1.5707963267948, -tmpheight);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + MiviTro.Geometry.Globals.HALF_PI, -tmpheight);
                                     break;
                                 case VdConstVerJust.VdTextVerBaseLine:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + 1.5707963267948, -Height);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + MiviTro.Geometry.Globals.HALF_PI, -Height);
                                     break;
                                 case VdConstVerJust.VdTextVerBottom:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + 1.5707963267948, -actualheight - tmpheight);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + MiviTro.Geometry.Globals.HALF_PI, -actualheight - tmpheight);
                                     break;
                             }
                             this.InsertionPoint = matri.Transform(insertionpoint);
@@ -4511,9 +4511,9 @@ namespace MiviTro.Professional.vdFigures
                     }
                     else if (this.Flag == VdConstTextstyleFlag.BACKWARD)
                     {
-                        if (!(matProps.Zangle > 1.5707963267948 && matProps.Zangle < 4.7123889803844))
+                        if (!(matProps.Zangle > MiviTro.Geometry.Globals.HALF_PI && matProps.Zangle < MiviTro.Geometry.Globals.VD_270PI))
                         {
-                            this.Rotation -= 3.1415926535898;
+                            this.Rotation -= MiviTro.Geometry.Globals.PI;
                             switch (this.HorJustify)
                             {
                                 case VdConstHorJust.VdTextHorLeft:
@@ -4539,16 +4539,16 @@ namespace MiviTro.Professional.vdFigures
                             switch (VerJustify)
                             {
                                 case VdConstVerJust.VdTextVerTop:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + 1.5707963267948, Height);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + MiviTro.Geometry.Globals.HALF_PI, Height);
                                     break;
                                 case VdConstVerJust.VdTextVerCen:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + 1.5707963267948, -tmpheight);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + MiviTro.Geometry.Globals.HALF_PI, -tmpheight);
                                     break;
                                 case VdConstVerJust.VdTextVerBaseLine:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + 1.5707963267948, -Height);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + MiviTro.Geometry.Globals.HALF_PI, -Height);
                                     break;
                                 case VdConstVerJust.VdTextVerBottom:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + 1.5707963267948, -actualheight - tmpheight);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation + MiviTro.Geometry.Globals.HALF_PI, -actualheight - tmpheight);
                                     break;
                             }
                             this.InsertionPoint = matri.Transform(insertionpoint);
@@ -4557,9 +4557,9 @@ namespace MiviTro.Professional.vdFigures
                     }
                     else if (this.Flag == VdConstTextstyleFlag.UPSIDEDOWN)
                     {
-                        if (matProps.Zangle > 1.5707963267948 && matProps.Zangle < 4.7123889803844)
+                        if (matProps.Zangle > MiviTro.Geometry.Globals.HALF_PI && matProps.Zangle < MiviTro.Geometry.Globals.VD_270PI)
                         {
-                            this.Rotation -= 3.1415926535898;
+                            this.Rotation -= MiviTro.Geometry.Globals.PI;
                             switch (this.HorJustify)
                             {
                                 case VdConstHorJust.VdTextHorLeft:
@@ -4585,16 +4585,16 @@ namespace MiviTro.Professional.vdFigures
                             switch (VerJustify)
                             {
                                 case VdConstVerJust.VdTextVerTop:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - 1.5707963267948, Height);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - MiviTro.Geometry.Globals.HALF_PI, Height);
                                     break;
                                 case VdConstVerJust.VdTextVerCen:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - 1.5707963267948, -tmpheight);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - MiviTro.Geometry.Globals.HALF_PI, -tmpheight);
                                     break;
                                 case VdConstVerJust.VdTextVerBaseLine:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - 1.5707963267948, -Height);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - MiviTro.Geometry.Globals.HALF_PI, -Height);
                                     break;
                                 case VdConstVerJust.VdTextVerBottom:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - 1.5707963267948, -actualheight - tmpheight);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - MiviTro.Geometry.Globals.HALF_PI, -actualheight - tmpheight);
                                     break;
                             }
                             this.InsertionPoint = matri.Transform(insertionpoint);
@@ -4602,9 +4602,9 @@ namespace MiviTro.Professional.vdFigures
                     }
                     else if (this.Flag == VdConstTextstyleFlag.BACKWARD_UPSIDEDOWN)
                     {
-                        if (!(matProps.Zangle > 1.5707963267948 && matProps.Zangle < 4.7123889803844))
+                        if (!(matProps.Zangle > MiviTro.Geometry.Globals.HALF_PI && matProps.Zangle < MiviTro.Geometry.Globals.VD_270PI))
                         {
-                            this.Rotation -= 3.1415926535898;
+                            this.Rotation -= MiviTro.Geometry.Globals.PI;
                             switch (this.HorJustify)
                             {
                                 case VdConstHorJust.VdTextHorLeft:
@@ -4630,16 +4630,16 @@ namespace MiviTro.Professional.vdFigures
                             switch (VerJustify)
                             {
                                 case VdConstVerJust.VdTextVerTop:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - 1.5707963267948, Height);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - MiviTro.Geometry.Globals.HALF_PI, Height);
                                     break;
                                 case VdConstVerJust.VdTextVerCen:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - 1.5707963267948, -tmpheight);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - MiviTro.Geometry.Globals.HALF_PI, -tmpheight);
                                     break;
                                 case VdConstVerJust.VdTextVerBaseLine:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - 1.5707963267948, -Height);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - MiviTro.Geometry.Globals.HALF_PI, -Height);
                                     break;
                                 case VdConstVerJust.VdTextVerBottom:
-                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - 1.5707963267948, -actualheight - tmpheight);
+                                    insertionpoint = gPoint.Polar(insertionpoint, Rotation - MiviTro.Geometry.Globals.HALF_PI, -actualheight - tmpheight);
                                     break;
                             }
                             this.InsertionPoint = matri.Transform(insertionpoint);
