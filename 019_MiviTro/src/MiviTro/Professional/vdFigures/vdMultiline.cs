@@ -1183,8 +1183,8 @@ namespace MiviTro.Professional.vdFigures
         {
             gPoint res = new gPoint();
 			//calcul angle de ligne par rapport à X
-            double Alp1 = Globals.GetAngle(pt1, pt2) + 1.5707963267948;
-            double Alp2 = Globals.GetAngle(pt2, pt3) + 1.5707963267948;
+            double Alp1 = Globals.GetAngle(pt1, pt2) + Globals.HALF_PI;
+            double Alp2 = Globals.GetAngle(pt2, pt3) + Globals.HALF_PI;
 			//calcul des 2 nouveaux points de lignes par rapport a l'offset
             gPoint MPt11 = pt1.Polar(Alp1, offset);
             gPoint MPt12 = pt2.Polar(Alp1, offset);
@@ -1202,8 +1202,8 @@ namespace MiviTro.Professional.vdFigures
         {
             gPoint res = new gPoint();
 			//calcul angle de ligne par rapport à X
-            double Alp1 = Globals.GetAngle(pt1, pt2) + 1.5707963267948;
-            double Alp2 = Globals.GetAngle(pt3, pt4) + 1.5707963267948;
+            double Alp1 = Globals.GetAngle(pt1, pt2) + Globals.HALF_PI;
+            double Alp2 = Globals.GetAngle(pt3, pt4) + Globals.HALF_PI;
 			//calcul des 2 nouveaux points de lignes par rapport a l'offset
             gPoint MPt11 = pt1.Polar(Alp1, offset);
             gPoint MPt12 = pt2.Polar(Alp1, offset);
@@ -1299,7 +1299,7 @@ namespace MiviTro.Professional.vdFigures
                     else
                     {
                         mEndAngle = Globals.GetAngle(mSamplePoints[v], mSamplePoints[v + 1]) + this.MultilineStyle.EndAngle;
-                        double Alp = Globals.GetAngle(mSamplePoints[v], mSamplePoints[v + 1]) + 1.5707963267948;
+                        double Alp = Globals.GetAngle(mSamplePoints[v], mSamplePoints[v + 1]) + Globals.HALF_PI;
                         gPoint Ptt22 = mSamplePoints[v + 1].Polar(mEndAngle, dif);
                         gPoint MPtt11 = mSamplePoints[v].Polar(Alp, dif);
                         gPoint MPtt12 = mSamplePoints[v + 1].Polar(Alp, dif);
@@ -1320,7 +1320,7 @@ namespace MiviTro.Professional.vdFigures
                             else
                             {
                                 mStartAngle = Globals.GetAngle(mSamplePoints[0], mSamplePoints[1]) + this.MultilineStyle.StartAngle;
-                                double Alp = Globals.GetAngle(mSamplePoints[0], mSamplePoints[1]) + 1.5707963267948;
+                                double Alp = Globals.GetAngle(mSamplePoints[0], mSamplePoints[1]) + Globals.HALF_PI;
                                 gPoint Ptt22 = mSamplePoints[0].Polar(mStartAngle, dif);
                                 gPoint MPtt11 = mSamplePoints[0].Polar(Alp, dif);
                                 gPoint MPtt12 = mSamplePoints[1].Polar(Alp, dif);
