@@ -1051,7 +1051,7 @@ namespace MiviTro.Professional.vdFigures
                     Document.MeterProgress.Progress();
 
                 double ang = Globals.FixAngle(orgcurve[i].GetAngle(orgcurve[i + 1]));
-                gPoint op2 = gPoint.Polar(orgcurve[i], ang - keeploc * 1.5707963267948, 1);
+                gPoint op2 = gPoint.Polar(orgcurve[i], ang - keeploc * Globals.HALF_PI, 1);
                 Vector v1 = new Vector(orgcurve[i], op2);
                 gPoint origin = gPoint.MidPoint(orgcurve[i], orgcurve[i + 1]);
                 Pface3pt[] obj_added_rejected = obj.Slice(origin, v1, Pface3pt.SildeCoverFacesFlag.addtonew, true, null,
@@ -1386,8 +1386,8 @@ namespace MiviTro.Professional.vdFigures
             // The sphere is a grid of (lon + 1) × (lat + 1) vertices. Each meridian runs from the
             // south pole at -π/2 to the north pole at +π/2. For lon=4, lat=2 that gives 15
             // vertices, and each pole position is repeated once per meridian.
-            double stepRho = 6.2831853071796 / lon;
-            double stepPhi = 3.1415926535898 / lat;
+            double stepRho = Globals.VD_TWOPI / lon;
+            double stepPhi = Globals.PI / lat;
             int currRho = 0;
             int currPhi = 0;
             int curPoint = 0;
@@ -1490,13 +1490,13 @@ namespace MiviTro.Professional.vdFigures
             np2.z = np2.z + hei;
             for (i = 0; i < num; i++)
             {
-                np = gPoint.Polar(p1, i * 6.2831853071796 / num, BaseRadius);
+                np = gPoint.Polar(p1, i * Globals.VD_TWOPI / num, BaseRadius);
                 VertexList.Add(np);
             }
 
             for (i = 0; i < num; i++)
             {
-                np = gPoint.Polar(np2, i * 6.2831853071796 / num, TopRadius);
+                np = gPoint.Polar(np2, i * Globals.VD_TWOPI / num, TopRadius);
                 VertexList.Add(np);
             }
 
