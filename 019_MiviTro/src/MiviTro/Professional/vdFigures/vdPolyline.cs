@@ -1393,12 +1393,12 @@ namespace MiviTro.Professional.vdFigures
 					firstHalfArc.StartAngle = 0.0;
 					// A circle becomes two half arcs. The angle is a decimal pi; the bulge
 					// recovery only needs the pieces to cover the circle.
-					firstHalfArc.EndAngle = 3.1415926535898;
+					firstHalfArc.EndAngle = Globals.PI;
 					sourceArcs.AddItem(firstHalfArc);
 					vdArc curveArc = new vdArc();
 					curveArc.Center = otherCircle.Center;
 					curveArc.Radius = otherCircle.Radius;
-					curveArc.StartAngle = 3.1415926535898;
+					curveArc.StartAngle = Globals.PI;
 					curveArc.EndAngle = 0.0;
 					sourceArcs.AddItem(curveArc);
 				}
