@@ -798,11 +798,11 @@ namespace MiviTro.Professional.vdFigures
                                 // away, so pi is added.
                                 if (insertion.x > grippoints[ind].x)
                                 {
-                                    angle = Globals.FixAngle(angle + 3.1415926535898);
+                                    angle = Globals.FixAngle(angle + Globals.PI);
                                 }
                                 if ((this.HorJustify == VdConstHorJust.VdTextHorFit) || (this.HorJustify == VdConstHorJust.VdTextHorAligned))
                                 {
-                                    if ((this.Flag & VdConstTextstyleFlag.BACKWARD) != 0) angle = 3.1415926535898 - angle;
+                                    if ((this.Flag & VdConstTextstyleFlag.BACKWARD) != 0) angle = Globals.PI - angle;
                                     if ((this.Flag & VdConstTextstyleFlag.UPSIDEDOWN) != 0) angle *= -1;
                                     // Aligned and Fit rotation is defined by the two points, so
                                     // the alignment point is placed on a circle of the old box
@@ -1373,7 +1373,7 @@ namespace MiviTro.Professional.vdFigures
             double angle = ecsmatrixProperties.Zangle;
 
             // BACKWARD text is stored half a turn from the angle the combined matrix reports.
-            if ((this.Flag & VdConstTextstyleFlag.BACKWARD) == VdConstTextstyleFlag.BACKWARD) angle -= 3.1415926535898;
+            if ((this.Flag & VdConstTextstyleFlag.BACKWARD) == VdConstTextstyleFlag.BACKWARD) angle -= Globals.PI;
             Rotation = Globals.FixAngle(angle);
 
             // Height follows the y scale only. The x to y ratio goes into the width factor, so
@@ -1431,9 +1431,9 @@ namespace MiviTro.Professional.vdFigures
                 // Text pointing left, between 90 and 270 degrees, is turned half a turn. Left and
                 // Right swap so the text stays in place. Aligned and Fit are excluded because
                 // their points set the rotation.
-                if ((zangle > 1.5707963267948) && (zangle < 4.7123889803844) && (this.HorJustify != VdConstHorJust.VdTextHorFit) && (this.HorJustify != VdConstHorJust.VdTextHorAligned))
+                if ((zangle > Globals.HALF_PI) && (zangle < Globals.VD_270PI) && (this.HorJustify != VdConstHorJust.VdTextHorFit) && (this.HorJustify != VdConstHorJust.VdTextHorAligned))
                 {
-                    Rotation -= 3.1415926535898;
+                    Rotation -= Globals.PI;
                     switch (HorJustify)
                     {
                         case VdConstHorJust.VdTextHorLeft:
@@ -1464,20 +1464,20 @@ namespace MiviTro.Professional.vdFigures
                     switch (VerJustify)
                     {
                         case VdConstVerJust.VdTextVerTop:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + 1.5707963267948, Height);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + 1.5707963267948, Height);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + Globals.HALF_PI, Height);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + Globals.HALF_PI, Height);
                             break;
                         case VdConstVerJust.VdTextVerCen:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + 1.5707963267948, -Δheight);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + 1.5707963267948, -Δheight);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + Globals.HALF_PI, -Δheight);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + Globals.HALF_PI, -Δheight);
                             break;
                         case VdConstVerJust.VdTextVerBaseLine:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + 1.5707963267948, -Height);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + 1.5707963267948, -Height);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + Globals.HALF_PI, -Height);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + Globals.HALF_PI, -Height);
                             break;
                         case VdConstVerJust.VdTextVerBottom:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + 1.5707963267948, -dHeight - Δheight);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + 1.5707963267948, -dHeight - Δheight);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + Globals.HALF_PI, -dHeight - Δheight);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + Globals.HALF_PI, -dHeight - Δheight);
                             break;
                     }
 
@@ -1489,9 +1489,9 @@ namespace MiviTro.Professional.vdFigures
             {
                 // BACKWARD text already reads reversed, so the half-turn applies in the opposite
                 // angle range.
-                if (((zangle <= 1.5707963267948) || (zangle >= 4.7123889803844)) && (this.HorJustify != VdConstHorJust.VdTextHorFit) && (this.HorJustify != VdConstHorJust.VdTextHorAligned))
+                if (((zangle <= Globals.HALF_PI) || (zangle >= Globals.VD_270PI)) && (this.HorJustify != VdConstHorJust.VdTextHorFit) && (this.HorJustify != VdConstHorJust.VdTextHorAligned))
                 {
-                    Rotation -= 3.1415926535898;
+                    Rotation -= Globals.PI;
                     switch (HorJustify)
                     {
                         case VdConstHorJust.VdTextHorLeft:
@@ -1518,20 +1518,20 @@ namespace MiviTro.Professional.vdFigures
                     switch (VerJustify)
                     {
                         case VdConstVerJust.VdTextVerTop:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + 1.5707963267948, Height);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + 1.5707963267948, Height);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + Globals.HALF_PI, Height);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + Globals.HALF_PI, Height);
                             break;
                         case VdConstVerJust.VdTextVerCen:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + 1.5707963267948, -Δheight);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + 1.5707963267948, -Δheight);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + Globals.HALF_PI, -Δheight);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + Globals.HALF_PI, -Δheight);
                             break;
                         case VdConstVerJust.VdTextVerBaseLine:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + 1.5707963267948, -Height);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + 1.5707963267948, -Height);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + Globals.HALF_PI, -Height);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + Globals.HALF_PI, -Height);
                             break;
                         case VdConstVerJust.VdTextVerBottom:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + 1.5707963267948, -dHeight - Δheight);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + 1.5707963267948, -dHeight - Δheight);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation + Globals.HALF_PI, -dHeight - Δheight);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation + Globals.HALF_PI, -dHeight - Δheight);
                             break;
                     }
                     InsertionPoint = m.Transform(localInsertionPoint);
@@ -1540,9 +1540,9 @@ namespace MiviTro.Professional.vdFigures
             }
             else if (this.Flag == VdConstTextstyleFlag.UPSIDEDOWN)
             {
-                if ((zangle > 1.5707963267948) && (zangle < 4.7123889803844) && (this.HorJustify != VdConstHorJust.VdTextHorFit) && (this.HorJustify != VdConstHorJust.VdTextHorAligned))
+                if ((zangle > Globals.HALF_PI) && (zangle < Globals.VD_270PI) && (this.HorJustify != VdConstHorJust.VdTextHorFit) && (this.HorJustify != VdConstHorJust.VdTextHorAligned))
                 {
-                    Rotation -= 3.1415926535898;
+                    Rotation -= Globals.PI;
                     switch (HorJustify)
                     {
                         case VdConstHorJust.VdTextHorLeft:
@@ -1571,20 +1571,20 @@ namespace MiviTro.Professional.vdFigures
                         case VdConstVerJust.VdTextVerTop:
                             // UPSIDEDOWN text has its up direction reversed, so the offset is
                             // taken perpendicular the other way.
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - 1.5707963267948, Height);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - 1.5707963267948, Height);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - Globals.HALF_PI, Height);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - Globals.HALF_PI, Height);
                             break;
                         case VdConstVerJust.VdTextVerCen:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - 1.5707963267948, -Δheight);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - 1.5707963267948, -Δheight);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - Globals.HALF_PI, -Δheight);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - Globals.HALF_PI, -Δheight);
                             break;
                         case VdConstVerJust.VdTextVerBaseLine:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - 1.5707963267948, -Height);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - 1.5707963267948, -Height);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - Globals.HALF_PI, -Height);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - Globals.HALF_PI, -Height);
                             break;
                         case VdConstVerJust.VdTextVerBottom:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - 1.5707963267948, -dHeight - Δheight);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - 1.5707963267948, -dHeight - Δheight);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - Globals.HALF_PI, -dHeight - Δheight);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - Globals.HALF_PI, -dHeight - Δheight);
                             break;
                     }
                     InsertionPoint = m.Transform(localInsertionPoint);
@@ -1593,9 +1593,9 @@ namespace MiviTro.Professional.vdFigures
             }
             else if (this.Flag == VdConstTextstyleFlag.BACKWARD_UPSIDEDOWN)
             {
-                if (((zangle <= 1.5707963267948) || (zangle >= 4.7123889803844)) && (this.HorJustify != VdConstHorJust.VdTextHorFit) && (this.HorJustify != VdConstHorJust.VdTextHorAligned))
+                if (((zangle <= Globals.HALF_PI) || (zangle >= Globals.VD_270PI)) && (this.HorJustify != VdConstHorJust.VdTextHorFit) && (this.HorJustify != VdConstHorJust.VdTextHorAligned))
                 {
-                    Rotation -= 3.1415926535898;
+                    Rotation -= Globals.PI;
                     switch (HorJustify)
                     {
                         case VdConstHorJust.VdTextHorLeft:
@@ -1622,20 +1622,20 @@ namespace MiviTro.Professional.vdFigures
                     switch (VerJustify)
                     {
                         case VdConstVerJust.VdTextVerTop:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - 1.5707963267948, Height);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - 1.5707963267948, Height);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - Globals.HALF_PI, Height);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - Globals.HALF_PI, Height);
                             break;
                         case VdConstVerJust.VdTextVerCen:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - 1.5707963267948, -Δheight);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - 1.5707963267948, -Δheight);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - Globals.HALF_PI, -Δheight);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - Globals.HALF_PI, -Δheight);
                             break;
                         case VdConstVerJust.VdTextVerBaseLine:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - 1.5707963267948, -Height);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - 1.5707963267948, -Height);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - Globals.HALF_PI, -Height);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - Globals.HALF_PI, -Height);
                             break;
                         case VdConstVerJust.VdTextVerBottom:
-                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - 1.5707963267948, -dHeight - Δheight);
-                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - 1.5707963267948, -dHeight - Δheight);
+                            localInsertionPoint = gPoint.Polar(localInsertionPoint, Rotation - Globals.HALF_PI, -dHeight - Δheight);
+                            localAlignmentPoint = gPoint.Polar(localAlignmentPoint, Rotation - Globals.HALF_PI, -dHeight - Δheight);
                             break;
                     }
                     InsertionPoint = m.Transform(localInsertionPoint);
