@@ -821,7 +821,7 @@ namespace MiviTro.Professional.vdObjects
                     pens = new vdGdiPenStyle(GridColorMinor, ablending);
                     pens.SetLwWidth((int)LineWeightMinor, null);
                     render.PushPenstyle(pens);
-                    minorGridView.Angle = 1.5707963267948;
+                    minorGridView.Angle = Globals.HALF_PI;
                     // A fifth of the major space puts four minor lines between each pair of major
                     // ones. For example, a space of 5 draws minor lines every 1 unit.
                     minorGridView.Offset = new gPoint(space / 5, 0);
@@ -841,7 +841,7 @@ namespace MiviTro.Professional.vdObjects
 
                 // π/2 draws vertical lines spaced along x; angle 0 draws horizontal lines spaced
                 // along y.
-                patline.Angle = 1.5707963267948;
+                patline.Angle = Globals.HALF_PI;
                 patline.Offset = new gPoint(space, 0);
                 grHatch.DrawPatternLineForBoundary(render, hatchOrigin, patline, polygonClip);
 
