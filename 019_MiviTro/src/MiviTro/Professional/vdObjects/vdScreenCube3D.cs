@@ -1008,7 +1008,7 @@ namespace MiviTro.Professional.vdObjects
 							ps2.color = edgecolor;
 							// Letter i sits at i times 90 degrees on the middle of the band: E at
 							// 0, N at 90, W at 180, S at 270, matching ViewPick's directions.
-							ts.DrawString(this, render, texts[selectedUserId], textheight, new gPoint(gPoint.Polar(new MiviTro.Geometry.gPoint(), 1.5707963267948 * selectedUserId,
+							ts.DrawString(this, render, texts[selectedUserId], textheight, new gPoint(gPoint.Polar(new MiviTro.Geometry.gPoint(), Globals.HALF_PI * selectedUserId,
 												(outerrad + innerrad) * .5), offsetZ + textthick * .5), grTextStyle.textjustflag.MiddleCenter,
 												new Vector(0), new Vector(), 0, textheight * .2, null, ps2, ps
 												);
@@ -1023,14 +1023,14 @@ namespace MiviTro.Professional.vdObjects
 							{
 								srender.ElementUserId = i;
 
-								ts.DrawString(this, render, texts[i], textheight, new gPoint(gPoint.Polar(new MiviTro.Geometry.gPoint(), 1.5707963267948 * i,
+								ts.DrawString(this, render, texts[i], textheight, new gPoint(gPoint.Polar(new MiviTro.Geometry.gPoint(), Globals.HALF_PI * i,
 									(outerrad + innerrad) * .5), offsetZ + textthick), grTextStyle.textjustflag.MiddleCenter,
 									new Vector(0), new Vector(), 0, 0, null, null, ps
 										);
 							}
 							else
 							{
-								ts.DrawString(this, render, texts[i], textheight, new gPoint(gPoint.Polar(new MiviTro.Geometry.gPoint(), 1.5707963267948 * i,
+								ts.DrawString(this, render, texts[i], textheight, new gPoint(gPoint.Polar(new MiviTro.Geometry.gPoint(), Globals.HALF_PI * i,
 									(outerrad + innerrad) * .5), offsetZ + textthick), grTextStyle.textjustflag.MiddleCenter,
 									new Vector(0), new Vector(), 0, 0, ps, null, null
 										);
