@@ -174,7 +174,7 @@ namespace MiviTro.Professional.vdPrimaries
 									(Globals.IntersectionLL2D(d1, d2, p1, p2, int1) > 0 && Globals.PointOnLine(p1, p2, int1)) ||
 									(Globals.IntersectionLL2D(d1, d2, p2, p3, int1) > 0 && Globals.PointOnLine(p2, p3, int1)) ||
 									(Globals.IntersectionLL2D(d1, d2, p3, p0, int1) > 0 && Globals.PointOnLine(p3, p0, int1))) &&
-									(Globals.IntersectionLL2D(d1, d2, pickpoi, pickpoi.Polar(d1.GetAngle(d2) + 1.5707963267948, 1), int1) > 0)
+									(Globals.IntersectionLL2D(d1, d2, pickpoi, pickpoi.Polar(d1.GetAngle(d2) + Globals.HALF_PI, 1), int1) > 0)
 									)
 								{
 									// Sets the foot's depth from the line's own depth, so the
