@@ -103,7 +103,7 @@ namespace MiviTro.Professional.vdPrimaries
             // each direction. For example, a 1000-unit view height over 500 pixels with dY = 1
             // gives 1000 > 110, so dY grows to 16. Doubling stops once a spacing passes half the
             // limits size, which keeps the loop finite when the limits are small.
-            while (Math.Abs(tPtX.x) < Globals.Sin(0.017453292519943) || Math.Abs(dHgt / (tPtX.x * dY)) > (iHigh * CellSize) || Math.Abs(dHgt * dRatio / (tPtX.x * dX)) > (iWide * CellSize))
+            while (Math.Abs(tPtX.x) < Globals.Sin(Globals.VD_PI_OVER_180) || Math.Abs(dHgt / (tPtX.x * dY)) > (iHigh * CellSize) || Math.Abs(dHgt * dRatio / (tPtX.x * dX)) > (iWide * CellSize))
             {
                 if (Math.Abs(dX) > box.Width / 2.0 || Math.Abs(dY) > box.Height / 2.0) break;
                 dX *= 2.0; dY *= 2.0;
