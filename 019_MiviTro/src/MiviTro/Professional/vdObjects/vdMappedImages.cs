@@ -133,10 +133,10 @@ namespace MiviTro.Professional.vdObjects
             base.InternalSetOwner(owner);
             // Passing a null owner detaches the children as well. Any other owner keeps this
             // collection as the children's owner.
-            vdBaseObject obj2 = (owner == null) ? null : ((vdBaseObject) this);
-            foreach (vdBaseObject obj3 in this)
+            vdBaseObject childOwner = (owner == null) ? null : ((vdBaseObject) this);
+            foreach (vdBaseObject child in this)
             {
-                obj3.InternalSetOwner(obj2);
+                child.InternalSetOwner(childOwner);
             }
         }
 
