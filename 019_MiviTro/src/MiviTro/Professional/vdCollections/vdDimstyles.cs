@@ -132,9 +132,9 @@ namespace MiviTro.Professional.vdCollections
         {
             if (this.mList.IsValidIndex(from) && this.mList.IsValidIndex(to))
             {
-                MiviTro.Professional.vdPrimaries.vdDimstyle obj2 = this[from];
+                MiviTro.Professional.vdPrimaries.vdDimstyle movedStyle = this[from];
                 this.mList.RemoveAt(from);
-                this.mList.InsertAt(to, obj2);
+                this.mList.InsertAt(to, movedStyle);
                 return true;
             }
             return false;
@@ -633,10 +633,10 @@ namespace MiviTro.Professional.vdCollections
             {
                 if ((item == null) || !this.FindItem(item))
                 {
-                    MiviTro.Professional.vdPrimaries.vdDimstyle obj2 = this.FindName("STANDARD");
-                    if (obj2 != null)
+                    MiviTro.Professional.vdPrimaries.vdDimstyle standardStyle = this.FindName("STANDARD");
+                    if (standardStyle != null)
                     {
-                        item = obj2;
+                        item = standardStyle;
                     }
                     else
                     {
