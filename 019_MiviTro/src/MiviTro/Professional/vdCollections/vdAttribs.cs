@@ -477,9 +477,9 @@ namespace MiviTro.Professional.vdCollections
       // in the shortened list. Membership does not change, so mdictionary is left as it is.
       if (!mList.IsValidIndex(from) || !mList.IsValidIndex(to))
         return false;
-      vdAttrib item1 = this[from];
+      vdAttrib movedAttrib = this[from];
       mList.RemoveAt(from);
-      mList.InsertAt(to, item1);
+      mList.InsertAt(to, movedAttrib);
       return true;
     }
 		#endregion
