@@ -1124,9 +1124,9 @@ namespace MiviTro.Professional.vdCollections
             // Nothing is recorded if the item is not in the collection or does not move.
             if (oldpos == -1) return;
             if (oldpos == newpos) return;
-            ObjectPosition item2 = new ObjectPosition(item, newpos, collection);
+            ObjectPosition positionUndo = new ObjectPosition(item, newpos, collection);
             // The old position is stored, so undo sets Position back to it.
-            doc.UndoHistory.Store(item2, "Position", oldpos);
+            doc.UndoHistory.Store(positionUndo, "Position", oldpos);
         }
 
         private ObjectPosition(object item,int newpos, MiviTro.Professional.vdCollections.IvdObjectCollection collection)
