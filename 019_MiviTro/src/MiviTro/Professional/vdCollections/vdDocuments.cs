@@ -360,13 +360,13 @@ namespace MiviTro.Professional.vdCollections
             // nested reference is left without its source.
             foreach (vdDocument item in this)
             {
-                foreach (vdBlock item2 in item.Blocks)
+                foreach (vdBlock otherBlock in item.Blocks)
                 {
-                    if (item2.Deleted)
+                    if (otherBlock.Deleted)
                         continue;
-                    if (!item2.IsXref)
+                    if (!otherBlock.IsXref)
                         continue;
-                    if (string.Compare(vdGlobals.GetFileName(item2.ExternalReferencePath), nameNoPath, true) == 0)
+                    if (string.Compare(vdGlobals.GetFileName(otherBlock.ExternalReferencePath), nameNoPath, true) == 0)
                         return false;
                 }
             }
@@ -411,13 +411,13 @@ namespace MiviTro.Professional.vdCollections
             string nameNoPath = vdGlobals.GetFileName(FileName);
             foreach (vdDocument item in this)
             {
-                foreach (vdBlock item2 in item.Blocks)
+                foreach (vdBlock referencingBlock in item.Blocks)
                 {
-                    if (item2.Deleted)
+                    if (referencingBlock.Deleted)
                         continue;
-                    if (!item2.IsXref)
+                    if (!referencingBlock.IsXref)
                         continue;
-                    if (string.Compare(vdGlobals.GetFileName(item2.ExternalReferencePath), nameNoPath, true) == 0)
+                    if (string.Compare(vdGlobals.GetFileName(referencingBlock.ExternalReferencePath), nameNoPath, true) == 0)
                         return false;
                 }
             }
