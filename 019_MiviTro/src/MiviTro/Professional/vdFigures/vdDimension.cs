@@ -2491,30 +2491,30 @@ namespace MiviTro.Professional.vdFigures
 
 		private string GetdimDefaultText(string strin)
 		{
-			string str1 = strin;
+			string formattedText = strin;
             double m = GetdimLength();
 			// The linear scale applies to every type except angular. For example, a length of 10
 			// with LinearScaleFactor 0.5 formats as 5.
 			if (this.dimType != VdConstDimType.dim_Angular ) m *= LinearScaleFactor;
 			// An empty dimText or "<>" means the text is built from the measurement. Any other
 			// text goes through the custom-text branch below.
-			if (str1 == "" || str1 == "<>")
+			if (formattedText == "" || formattedText == "<>")
 			{
 				string preString = "";
 				string postString = "";
-				string str0 = this.PostString;
+				string postTemplate = this.PostString;
 				// A "<>" inside PostString splits it into prefix and suffix around the value. For
 				// example, "R<>mm" gives pre "R" and post "mm". Without "<>", the whole string is
 				// a suffix.
-				int ind1 = str0.IndexOf("<>");
-				if (ind1 == -1) 
+				int valueMarkerIndex = postTemplate.IndexOf("<>");
+				if (valueMarkerIndex == -1) 
 				{
-					postString = str0;
+					postString = postTemplate;
 				}
 				else
 				{
-					preString = str0.Substring(0,ind1);
-					postString = str0.Substring(ind1+2);
+					preString = postTemplate.Substring(0,valueMarkerIndex);
+					postString = postTemplate.Substring(valueMarkerIndex+2);
 				}
 				
 				if (this.dimType == VdConstDimType.dim_Angular)
@@ -2523,7 +2523,7 @@ namespace MiviTro.Professional.vdFigures
 					{
 						// m is in degrees here (GetdimLength converted it), so it is turned back
 						// into radians for FormatAngle.
-						str1 = AngularUnits.FormatAngle(Globals.DegreesToRadians(m));				
+						formattedText = AngularUnits.FormatAngle(Globals.DegreesToRadians(m));				
 						if (this.DimTol) 
 						{
                             string sTp = AngularUnits.FormatAngle(AngularUnits.AsRadians(this.DimTp));
@@ -2532,35 +2532,35 @@ namespace MiviTro.Professional.vdFigures
 							// "{\A0;\H0.5x;\S+0.1^-0.05;}", formatted per the current units.
 							if (this.DimTm != this.DimTp)
 							{
-								str1 += "{\\A0;\\H0.5x;\\S";
-								if (this.DimTp > 0) str1+="+";
-                                str1 += sTp;
-								str1 += "^";
+								formattedText += "{\\A0;\\H0.5x;\\S";
+								if (this.DimTp > 0) formattedText+="+";
+                                formattedText += sTp;
+								formattedText += "^";
                                 string sTm = AngularUnits.FormatAngle(AngularUnits.AsRadians(this.DimTm));
 								// A negative lower limit is shown as "+" with its absolute value.
 								// A non-negative one gets "-".
 								if (this.DimTm < 0)
 								{
-									str1 += "+";
+									formattedText += "+";
                                     sTm = AngularUnits.FormatAngle(AngularUnits.AsRadians(this.DimTm) * -1);
 								}
 								else
 								{
-									str1 += "-";
+									formattedText += "-";
 								}
-                                str1 += sTm;
-								str1 += ";}";
+                                formattedText += sTm;
+								formattedText += ";}";
 							}
 							else
 							{
-								str1 += "{\\A1;\\H0.9x;";
-								str1+="±";
+								formattedText += "{\\A1;\\H0.9x;";
+								formattedText+="±";
                                 if (this.DimTp < 0)
 								{
                                     sTp = AngularUnits.FormatAngle(AngularUnits.AsRadians(this.DimTp) * -1);
 								}
-                                str1 += sTp;
-								str1+="}";
+                                formattedText += sTp;
+								formattedText+="}";
 							}
 						}
 					}
@@ -2568,46 +2568,46 @@ namespace MiviTro.Professional.vdFigures
 					{
                         // AngularType.Length: m already holds the arc length (in this branch the
                         // linear scale is not applied), and it is formatted with the linear units.
-                        str1 = this.LinearUnits.FormatLength(m);
+                        formattedText = this.LinearUnits.FormatLength(m);
 						if (this.DimTol) 
 						{
                             string sTp = this.LinearUnits.FormatLength(this.DimTp);
 							if (this.DimTm != this.DimTp)
 							{
-								str1 += "{\\A0;\\H0.5x;\\S";
-								if (this.DimTp > 0) str1+="+";
-                                str1 += sTp;
-								str1 += "^";
+								formattedText += "{\\A0;\\H0.5x;\\S";
+								if (this.DimTp > 0) formattedText+="+";
+                                formattedText += sTp;
+								formattedText += "^";
                                 string sTm = this.LinearUnits.FormatLength(this.DimTm);
 								if (this.DimTm < 0)
 								{
-									str1 += "+";
+									formattedText += "+";
                                     sTm = this.LinearUnits.FormatLength(this.DimTm * -1);
 								}
 								else
 								{
-									str1 += "-";
+									formattedText += "-";
 								}
-                                str1 += sTm;
-								str1 += ";}";
+                                formattedText += sTm;
+								formattedText += ";}";
 							}
 							else
 							{
-								str1 += "{\\A1;\\H0.9x;";
-								str1+="±";
+								formattedText += "{\\A1;\\H0.9x;";
+								formattedText+="±";
                                 if (this.DimTp < 0)
 								{
                                     sTp = this.LinearUnits.FormatLength(this.DimTp * -1);
 								}
-                                str1 += sTp;
-								str1+="}";
+                                formattedText += sTp;
+								formattedText+="}";
 							}
 						}
 					}
 				}
 				else
 				{
-                    str1 = this.LinearUnits.FormatLength(m);
+                    formattedText = this.LinearUnits.FormatLength(m);
                     // Fraction layout rewriting applies only to fractional and architectural
                     // units.
                     if (this.LinearUnits.UType == LUnits.LUnitType.lu_Fractional ||
@@ -2621,70 +2621,70 @@ namespace MiviTro.Professional.vdFigures
                                 // quote follows the space, only the space is dropped; otherwise \S
                                 // is inserted to mark the stacked part. Diagonal stacking uses '#'
                                 // in place of '/'.
-                                int bb = str1.IndexOf(' ');
+                                int bb = formattedText.IndexOf(' ');
                                 if (bb != -1)
                                 {
-                                    if (str1.Length > bb + 1 && str1[bb + 1] == '\"')
+                                    if (formattedText.Length > bb + 1 && formattedText[bb + 1] == '\"')
                                     {
                                         // Fractional units strip inch quote marks; architectural
                                         // units keep them.
-                                        str1 = str1.Remove(bb, 1);
-                                        str1 = "\\A1;" + str1;
+                                        formattedText = formattedText.Remove(bb, 1);
+                                        formattedText = "\\A1;" + formattedText;
                                         if (this.LinearUnits.UType == LUnits.LUnitType.lu_Fractional)
-                                            str1 = str1.Replace("\"", "");
-                                        str1 = str1.Replace("/", "#");
+                                            formattedText = formattedText.Replace("\"", "");
+                                        formattedText = formattedText.Replace("/", "#");
                                     }
                                     else
                                     {
-                                        str1 = str1.Insert(bb, "\\S");
-                                        str1 = "\\A1;" + str1;
+                                        formattedText = formattedText.Insert(bb, "\\S");
+                                        formattedText = "\\A1;" + formattedText;
                                         if (this.LinearUnits.UType == LUnits.LUnitType.lu_Fractional)
-                                            str1 = str1.Replace("\"", "");
-                                        str1 = str1.Replace("/", "#");
-                                        str1 += ";";
+                                            formattedText = formattedText.Replace("\"", "");
+                                        formattedText = formattedText.Replace("/", "#");
+                                        formattedText += ";";
                                     }
                                 }
                                 break;
                             case FractionalTypeEnum.Horizontal:
-                                int cc = str1.IndexOf(' ');
+                                int cc = formattedText.IndexOf(' ');
                                 if (cc != -1)
                                 {
-                                    if (str1.Length > cc + 1 && str1[cc + 1] == '\"')
+                                    if (formattedText.Length > cc + 1 && formattedText[cc + 1] == '\"')
                                     {
-                                        str1 = str1.Remove(cc, 1);
-                                        str1 = "\\A1;" + str1;
+                                        formattedText = formattedText.Remove(cc, 1);
+                                        formattedText = "\\A1;" + formattedText;
                                         if (this.LinearUnits.UType == LUnits.LUnitType.lu_Fractional)
-                                            str1 = str1.Replace("\"", "");
+                                            formattedText = formattedText.Replace("\"", "");
                                     }
                                     else
                                     {
-                                        str1 = str1.Insert(cc, "\\S");
-                                        str1 = "\\A1;" + str1;
+                                        formattedText = formattedText.Insert(cc, "\\S");
+                                        formattedText = "\\A1;" + formattedText;
                                         if (this.LinearUnits.UType == LUnits.LUnitType.lu_Fractional)
-                                            str1 = str1.Replace("\"", "");
+                                            formattedText = formattedText.Replace("\"", "");
                                         // The closing ';' of the stack must come before a trailing
                                         // quote, so that the quote is not stacked.
-                                        if (str1[str1.Length - 1] == '\"')
-                                            str1 = str1.Insert(str1.Length - 1, ";");
+                                        if (formattedText[formattedText.Length - 1] == '\"')
+                                            formattedText = formattedText.Insert(formattedText.Length - 1, ";");
                                         else
-                                            str1 += ";";
+                                            formattedText += ";";
                                     }
                                 }
                                 break;
                             // No stacking code is inserted. A space directly before a quote is
                             // still removed, and the \A1; alignment prefix is always added.
                             case FractionalTypeEnum.NotStacked:
-                                int aa = str1.IndexOf(' ');
+                                int aa = formattedText.IndexOf(' ');
                                 if (aa != -1)
                                 {
-                                    if (str1.Length > aa + 1 && str1[aa + 1] == '\"')
+                                    if (formattedText.Length > aa + 1 && formattedText[aa + 1] == '\"')
                                     {
-                                        str1 = str1.Remove(aa, 1);
+                                        formattedText = formattedText.Remove(aa, 1);
                                     }
                                 }
-                                str1 = "\\A1;" + str1;
+                                formattedText = "\\A1;" + formattedText;
                                 if (this.LinearUnits.UType == LUnits.LUnitType.lu_Fractional)
-                                    str1 = str1.Replace("\"", "");
+                                    formattedText = formattedText.Replace("\"", "");
                                 break;
                         }                       
                         
@@ -2694,33 +2694,33 @@ namespace MiviTro.Professional.vdFigures
                         string sTp = this.LinearUnits.FormatLength(this.DimTp);
 						if (this.DimTm != this.DimTp)
 						{
-							str1 += "{\\A0;\\H0.5x;\\S";
-							if (this.DimTp > 0) str1+="+";
-                            str1 += sTp;
-							str1 += "^";
+							formattedText += "{\\A0;\\H0.5x;\\S";
+							if (this.DimTp > 0) formattedText+="+";
+                            formattedText += sTp;
+							formattedText += "^";
                             string sTm = this.LinearUnits.FormatLength(this.DimTm);
 							if (this.DimTm < 0)
 							{
-								str1 += "+";
+								formattedText += "+";
                                 sTm = this.LinearUnits.FormatLength(this.DimTm * -1);
 							}
 							else
 							{
-								str1 += "-";
+								formattedText += "-";
 							}
-                            str1 += sTm;
-							str1 += ";}";
+                            formattedText += sTm;
+							formattedText += ";}";
 						}
 						else
 						{
-							str1 += "{\\A1;\\H0.9x;";
-							str1+="±";
+							formattedText += "{\\A1;\\H0.9x;";
+							formattedText+="±";
                             if (this.DimTp < 0)
 							{
                                 sTp = this.LinearUnits.FormatLength(this.DimTp * -1);
 							}
-                            str1 += sTp;
-							str1+="}";
+                            formattedText += sTp;
+							formattedText+="}";
 						}
 					}
 					
@@ -2729,15 +2729,15 @@ namespace MiviTro.Professional.vdFigures
 					// and tolerance.
 					if (this.dimType == VdConstDimType.dim_Diameter)
 					{
-						str1 = (Style != null ? Style : mCustomStyle).DiameterSymbol+str1;
+						formattedText = (Style != null ? Style : mCustomStyle).DiameterSymbol+formattedText;
 					}
 					else if (this.dimType == VdConstDimType.dim_Radial)
 					{
-						str1 = (Style != null ? Style : mCustomStyle).RadialSymbol+str1;
+						formattedText = (Style != null ? Style : mCustomStyle).RadialSymbol+formattedText;
 					}
 				}
 				// Prefix and suffix wrap the whole value, symbol and tolerance.
-				str1 = preString+str1+postString;
+				formattedText = preString+formattedText+postString;
 			}
 			else
 			{
@@ -2746,20 +2746,20 @@ namespace MiviTro.Professional.vdFigures
 				string prev = "";
 				prev = GetdimDefaultText(prev);
 				// Only the first "\X" is turned into a paragraph break "\P".
-				int index = str1.IndexOf("\\X");
+				int index = formattedText.IndexOf("\\X");
 				if (index >= 0)
 				{
-					str1 = str1.Substring(0,index)+"\\P"+str1.Substring(index+2);
+					formattedText = formattedText.Substring(0,index)+"\\P"+formattedText.Substring(index+2);
 				}
-				str1 = str1.Replace("<>",prev);
+				formattedText = formattedText.Replace("<>",prev);
 			}
             // The document gets the final word on the displayed string through its
             // GetDimensionText event, in every branch.
             if (this.Document != null)
             {
-                this.Document.RaiseGetDimensionText(this,ref str1);           
+                this.Document.RaiseGetDimensionText(this,ref formattedText);           
             }
-            return str1;
+            return formattedText;
 		}
 				
 		/// <summary>
