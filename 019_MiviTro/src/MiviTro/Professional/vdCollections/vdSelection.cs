@@ -768,9 +768,9 @@ namespace MiviTro.Professional.vdCollections
                     // Last looks at the layout's final entity only. If that one is hidden, it
                     // selects nothing rather than searching further back.
                     if (arr.Count == 0) return false;
-                    MiviTro.Professional.vdPrimaries.vdFigure fig1 = arr[arr.Count - 1];
-                    if (!fig1.IsVisible()) return false;
-                    else return this.AddItem(fig1, true, AddItemCheck.Nochecking);
+                    MiviTro.Professional.vdPrimaries.vdFigure lastFigure = arr[arr.Count - 1];
+                    if (!lastFigure.IsVisible()) return false;
+                    else return this.AddItem(lastFigure, true, AddItemCheck.Nochecking);
                 default:
                     return false;
             }
