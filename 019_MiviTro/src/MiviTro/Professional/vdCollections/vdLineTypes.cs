@@ -1447,26 +1447,26 @@ namespace MiviTro.Professional.vdCollections
                                 // in radians.
                                 for (int j = 2; j < toks.Length; j++)
                                 {
-                                    string[] prevalance = toks[j].Trim().ToUpper(System.Globalization.CultureInfo.InvariantCulture).Split(new char[] { '=' });
-                                    if (prevalance != null && prevalance.Length == 2)
+                                    string[] keyValue = toks[j].Trim().ToUpper(System.Globalization.CultureInfo.InvariantCulture).Split(new char[] { '=' });
+                                    if (keyValue != null && keyValue.Length == 2)
                                     {
-                                        double num1 = 0.0;
+                                        double entryValue = 0.0;
                                         try
                                         {
-                                            num1 = double.Parse(prevalance[1], MiviTro.Serialize.Activator.GetNumberFormat());
+                                            entryValue = double.Parse(keyValue[1], MiviTro.Serialize.Activator.GetNumberFormat());
                                         }
                                         catch
                                         {
                                         }
 
-                                        if (prevalance[0] == "X")
-                                            segm.ShapeOffsetX = num1;
-                                        else if (prevalance[0] == "Y")
-                                            segm.ShapeOffsetY = num1;
-                                        else if (prevalance[0] == "S")
-                                            segm.ShapeScale = num1;
-                                        else if (prevalance[0] == "R")
-                                            segm.ShapeRotation = Globals.DegreesToRadians(num1);
+                                        if (keyValue[0] == "X")
+                                            segm.ShapeOffsetX = entryValue;
+                                        else if (keyValue[0] == "Y")
+                                            segm.ShapeOffsetY = entryValue;
+                                        else if (keyValue[0] == "S")
+                                            segm.ShapeScale = entryValue;
+                                        else if (keyValue[0] == "R")
+                                            segm.ShapeRotation = Globals.DegreesToRadians(entryValue);
                                     }
                                 }
                                 // A text or shape element takes over the length of the dash just
