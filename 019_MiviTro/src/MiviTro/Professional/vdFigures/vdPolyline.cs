@@ -1554,8 +1554,7 @@ namespace MiviTro.Professional.vdFigures
 		public override double TestOffsetSide(gPoint pt)
 		{
 			gPoints samplePointsThis = GetSamplePointsThis(0, 0.0);
-			gPoint pt2 = ECSMatrix.GetInvertion().Transform(pt);
-			return samplePointsThis.TestOffsetSide(pt2);
+			return samplePointsThis.TestOffsetSide(ECSMatrix.GetInvertion().Transform(pt));
 		}
 
 		public vdCurves getOffsetCurveEx(double offsetDist, int curveResolution, double Equality)
@@ -2701,8 +2700,7 @@ namespace MiviTro.Professional.vdFigures
 				}
 				return false;
 			}
-			gPoint pt2 = ECSMatrix.Transform(pt);
-			return PointOnCurve(pt2, IsInECS: false);
+			return PointOnCurve(ECSMatrix.Transform(pt), IsInECS: false);
 		}
 
 		/// <summary>
@@ -3963,8 +3961,7 @@ namespace MiviTro.Professional.vdFigures
 			{
 				return -1;
 			}
-			double paramAtPoint = getParamAtPoint(closestPointTo);
-			return SegmentIndexFromParam(paramAtPoint);
+			return SegmentIndexFromParam(getParamAtPoint(closestPointTo));
 		}
 
 		/// <summary>
@@ -4527,8 +4524,7 @@ namespace MiviTro.Professional.vdFigures
 							statusDraw = HatchProperties.FillRegion(render);
 							hatchFilled = (statusDraw != vdRender.DrawStatus.Break);
 						}
-						bool fillTopFace = Thickness != 0.0 && hatchFilled;
-						if (fillTopFace)
+						if (Thickness != 0.0 && hatchFilled)
 						{
 							Matrix mat = new Matrix();
 							mat.TranslateMatrix(0.0, 0.0, Thickness);
