@@ -119,9 +119,9 @@ Namespace Layouts
             If _go Then
                 MyBase.Displacement(False) = _ff
             End If
-            Dim obj As SwitchBoardOM = Me._get_active_previous
-            If Not obj Is Nothing Then
-                obj._displace_left(_ff, True)
+            Dim previousSwitchboard As SwitchBoardOM = Me._get_active_previous
+            If Not previousSwitchboard Is Nothing Then
+                previousSwitchboard._displace_left(_ff, True)
             End If
         End Sub
 
@@ -130,9 +130,9 @@ Namespace Layouts
             If _go Then
                 MyBase.Displacement(False) = _ff
             End If
-            Dim obj As SwitchBoardOM = Me._get_active_next()
-            If Not obj Is Nothing Then
-                obj._displace_right(_ff, True)
+            Dim nextSwitchboard As SwitchBoardOM = Me._get_active_next()
+            If Not nextSwitchboard Is Nothing Then
+                nextSwitchboard._displace_right(_ff, True)
             End If
         End Sub
 
@@ -146,9 +146,9 @@ Namespace Layouts
             If _go Then
                 Me._offset_internal(_ff)
             End If
-            Dim obj As SwitchBoardOM = Me._get_active_previous
-            If Not obj Is Nothing Then
-                obj._offset_left(_ff, True)
+            Dim previousSwitchboard As SwitchBoardOM = Me._get_active_previous
+            If Not previousSwitchboard Is Nothing Then
+                previousSwitchboard._offset_left(_ff, True)
             End If
         End Sub
 
@@ -157,9 +157,9 @@ Namespace Layouts
             If _go Then
                 Me._offset_internal(_ff)
             End If
-            Dim obj As SwitchBoardOM = Me._get_active_next()
-            If Not obj Is Nothing Then
-                obj._offset_right(_ff, True)
+            Dim nextSwitchboard As SwitchBoardOM = Me._get_active_next()
+            If Not nextSwitchboard Is Nothing Then
+                nextSwitchboard._offset_right(_ff, True)
             End If
         End Sub
 
@@ -183,11 +183,11 @@ Namespace Layouts
         End Sub
 
         Protected Sub _origin_internal(_f As MiviTro.Geometry.gPoint) Implements SwitchBoardOM._origin_internal
-            Dim obj As SwitchBoardOM = Me._get_active_previous
-            If Not obj Is Nothing Then
+            Dim previousSwitchboard As SwitchBoardOM = Me._get_active_previous
+            If Not previousSwitchboard Is Nothing Then
                 ' While the previous board is placing this switchboard, only this board and those
                 ' to its right shift, and the previous board stays put.
-                If Not obj._placing_switchboard Then
+                If Not previousSwitchboard._placing_switchboard Then
                     Me._maintain_coupled_arrangement_origin(_f)
                 Else
                     Me._offset_right(_f)
@@ -296,11 +296,11 @@ Namespace Layouts
                     If Not Me._displacement Then
                         Me._check_undo_ecs_matrix()
                         Me._displacement = True
-                        Dim obj As SwitchBoardOM = Me._get_active_previous()
-                        If Not obj Is Nothing Then
+                        Dim previousSwitchboard As SwitchBoardOM = Me._get_active_previous()
+                        If Not previousSwitchboard Is Nothing Then
                             ' While the previous board is placing this one, only this board and
                             ' the boards to its right are displaced.
-                            If Not obj._placing_switchboard Then
+                            If Not previousSwitchboard._placing_switchboard Then
                                 Me._maintain_coupled_arrangement(value)
                             Else
                                 Me._displace_right(value)
