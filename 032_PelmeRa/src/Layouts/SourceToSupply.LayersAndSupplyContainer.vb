@@ -17,8 +17,8 @@ Namespace Layouts
         Implements SwitchBoardOM
         Protected Sub _incomer_devices()
             _check_undo()
-            Dim g2 As Object
-            If Group IsNot Nothing Then g2 = Group.DisableLayout()
+            Dim groupLayoutId As Object
+            If Group IsNot Nothing Then groupLayoutId = Group.DisableLayout()
             Dim id As Guid = DisableLayout()
             If Source.ConductorShown Then
                 _incomer_conductor_handler()
@@ -30,7 +30,7 @@ Namespace Layouts
             Dim _g3 As Guid
             ' If there was no Group when layout was disabled, the empty Guid is passed.
             If Group IsNot Nothing Then
-                Group.EnableLayout(If(g2 Is Nothing, _g3, CType(g2, Guid)))
+                Group.EnableLayout(If(groupLayoutId Is Nothing, _g3, CType(groupLayoutId, Guid)))
             End If
             EnableLayout(id)
         End Sub
