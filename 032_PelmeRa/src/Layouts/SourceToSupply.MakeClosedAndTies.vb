@@ -213,12 +213,12 @@ Namespace Layouts
                         Next
                         ' This is the union of both parallel lists without duplicates, with
                         ' identical sources listed first.
-                        Dim array As New List(Of supply)
-                        array.AddRange(p.ParallelSources)
+                        Dim allParallel As New List(Of supply)
+                        allParallel.AddRange(p.ParallelSources)
                         For Each item In p.ParallelNonIndenticalSources
-                            If Not array.Contains(item) Then array.Add(item)
+                            If Not allParallel.Contains(item) Then allParallel.Add(item)
                         Next
-                        _show_parallel_through_ties(array)
+                        _show_parallel_through_ties(allParallel)
                     End If
 
                 ElseIf ActiveSwitchboard IsNot Nothing Then
