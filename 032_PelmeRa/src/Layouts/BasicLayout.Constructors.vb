@@ -11,10 +11,10 @@ Namespace Layouts
         Implements LayoutOM
         Public Function DisableRestore() As Guid Implements Primitives.ExposedLayoutOM.DisableRestore
             If _lock_no_restore Is Nothing Then
-                Dim obj = Guid.NewGuid()
-                _lock_no_restore = obj
+                Dim restoreLock = Guid.NewGuid()
+                _lock_no_restore = restoreLock
                 _no_restore = True
-                Return obj
+                Return restoreLock
             End If
         End Function
         ''' <summary>
