@@ -70,7 +70,7 @@ Namespace Layouts
             If Not _tethering_distribution_circuits Then
                 _tethering_distribution_circuits = True
                 Me._check_undo()
-                Dim g2 As Guid = DisableLayoutHandlerAfter()
+                Dim handlerAfterId As Guid = DisableLayoutHandlerAfter()
                 For Each pi As PositionInformation In Me._position_information
                     Dim tc As GroupOM = TryCast(pi._circuit, GroupOM)
                     If Not tc Is Nothing Then
@@ -85,17 +85,17 @@ Namespace Layouts
                                 Dim tsc As SwitchBoardOM
                                 tsc = TryCast(tc, SwitchBoardOM)
                                 If Not tsc Is Nothing Then
-                                    Dim tc1 As SwitchBoardOM = tsc._obtain_central_switchboard()
+                                    Dim centralBoard As SwitchBoardOM = tsc._obtain_central_switchboard()
                                     ' A switchboard whose central board has a leveled supply stays
                                     ' untethered.
-                                    If tc1._has_leveled_supply Then
+                                    If centralBoard._has_leveled_supply Then
                                         Continue For
                                     End If
                                     ' The flags are cleared before the tether handling, which runs
                                     ' on the central switchboard rather than on tc.
                                     tc.Untethered = False
                                     pi._circuit.IsManualMode = False
-                                    tc1._handle_tether_internal()
+                                    centralBoard._handle_tether_internal()
                                 Else
                                     tc.Untethered = False
                                     pi._circuit.IsManualMode = False
@@ -105,7 +105,7 @@ Namespace Layouts
                         End If
                     End If
                 Next
-                Me.EnableLayoutHandlerAfter(g2)
+                Me.EnableLayoutHandlerAfter(handlerAfterId)
                 AfterModification()
                 _tethering_distribution_circuits = False
             End If
