@@ -70,8 +70,8 @@ Namespace Layouts
 
             ' Both handlers are disabled before the regrow and re-enabled only after it, so the
             ' regrow does not trigger an update or layout on every intermediate step.
-            Dim IDSupp1 As Guid = Me.DisableUpdate
-            Dim IDREGR2 As Guid = Me.DisableLayoutHandlerAfter
+            Dim updateLockId As Guid = Me.DisableUpdate
+            Dim handlerAfterId As Guid = Me.DisableLayoutHandlerAfter
 
             Me._force_non_possition_locked = Not IsManualMode
 
@@ -134,8 +134,8 @@ Namespace Layouts
 LAYOUT:
             Me._Regrow(Me.Atoms.Length)
 
-            Me.EnableUpdate(IDSupp1)
-            Me.EnableLayoutHandlerAfter(IDREGR2)
+            Me.EnableUpdate(updateLockId)
+            Me.EnableLayoutHandlerAfter(handlerAfterId)
 
             Me._source.Internal.Update()
 
