@@ -265,9 +265,9 @@ Namespace Layouts
         ''' </summary>
         Function _condition_for_extension(ByVal who As Primitives.CircuitOM)
             If (Helper._is_extension(who)) Then
-                Dim obj As PelmeRa.Primitives.SwitchBoardOM = TryCast(who, PelmeRa.Primitives.SwitchBoardOM)
-                If (obj IsNot Nothing) Then
-                    Return Not obj.ChangingSupply()
+                Dim asSwitchboard As PelmeRa.Primitives.SwitchBoardOM = TryCast(who, PelmeRa.Primitives.SwitchBoardOM)
+                If (asSwitchboard IsNot Nothing) Then
+                    Return Not asSwitchboard.ChangingSupply()
                 End If
                 Return True
             End If
