@@ -259,9 +259,9 @@ x:
 
                 db.y *= Primary.ProjectionFactorY
 
-                Dim num = atom.BoundingBox
+                Dim atomBox = atom.BoundingBox
 
-                p000 = Primary._pivot(num)
+                p000 = Primary._pivot(atomBox)
 
                 p001 = atom(False) - p000
 
