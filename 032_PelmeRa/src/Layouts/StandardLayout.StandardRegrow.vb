@@ -32,7 +32,6 @@ Namespace Layouts
       Dim conductor_end_pos As gPoint
       Dim sort_func As Func(Of gPoint, gPoint, Integer)
       Dim _ext As ConductorExtension
-      Dim bridge2 As Bridge
 
       who._ways = Array.CreateInstance(GetType(gPoint()), total_wire_ways)
 
@@ -262,11 +261,11 @@ Namespace Layouts
 
     Public Overrides Sub _reset_all_connections_from_phase(ByVal index As UInt32, ByVal phase As ElectricalOMCommon.Elements.Phase, Optional ByVal side As FeederSide = FeederSide.One)
       Dim phase_indexes As UInt32()
-      Dim array As List(Of gPoint)
+      Dim phaseConnections As List(Of gPoint)
       Dim st, en As gPoint
       ' The base index is reset even if the phase indexes do not include 0.
       Me.Internal._reset_connections_suppress_event(index, side)
-      array = New List(Of gPoint)
+      phaseConnections = New List(Of gPoint)
 
       phase_indexes = Me._phase_indexes(phase)
 
@@ -280,9 +279,9 @@ Namespace Layouts
       For Each k As UInt32 In phase_indexes
         Me.Internal._reset_connections_suppress_event(index + k, side)
         Me.Internal._reset_conductor_extensions(index + k, side)
-        array.Add(Me.Internal.Connection(index + k, side))
+        phaseConnections.Add(Me.Internal.Connection(index + k, side))
       Next
-      Me._midpoint(st, en, array.ToArray)
+      Me._midpoint(st, en, phaseConnections.ToArray)
       Me.Internal._external_device_connection(index, en, side)
       Me.Internal._reposition_external_devices(index, side)
 
