@@ -68,7 +68,7 @@ Namespace Layouts
                 conductor = PelmeRa.Groups.Functions._find_element_from_way(ci, _index_offset, AllSwitchboards)
             End If
             If (conductor IsNot Nothing) Then
-                Dim chg = CType(ci - ci1, Integer)
+                Dim chg = ci - ci1
                 _index += chg
 
                 indexes = _phase_indexes(conductor.Phase)
