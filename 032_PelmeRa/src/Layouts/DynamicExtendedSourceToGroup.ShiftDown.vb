@@ -125,7 +125,7 @@ Namespace Layouts
         Public Overrides Function _find_real_index_from_node_index(node As ElectricalOMCommon.Tree.TreeNode, parent As ElectricalOMCommon.Tree.TreeNode) As UInteger Implements Primitives.GroupOM._find_real_index_from_node_index
             Dim index As UInteger = parent.Nodes.IndexOf(node)
             Dim An As UInteger
-            Dim u2 As UInteger
+            Dim phaseStep As UInteger
             Dim _counter As Integer
 
             If index > 0 AndAlso TypeOf parent Is db AndAlso CType(parent, db).isSwitchboard Then
@@ -148,28 +148,28 @@ Namespace Layouts
             Dim _phase = element._find_phase(TreeNode)
 
             If _phase = Phase.RST Then
-                u2 = 3
+                phaseStep = 3
             Else
-                u2 = 1
+                phaseStep = 1
             End If
 
             ' A circuit group whose node is a transformer/inverter steps one atom at a time even
             ' under RST.
             If Not Group Is Nothing AndAlso TypeOf Group Is Primitives.CircuitOM AndAlso Not TryCast(Group, Primitives.CircuitOM).TreeNode Is Nothing AndAlso CType(Group, Primitives.CircuitOM).TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Circuit AndAlso CType(CType(Group, Primitives.CircuitOM).TreeNode, db)._TransformerInverter Then
-                u2 = 1
+                phaseStep = 1
             End If
 
-            ' _counter counts only slots that are not skipped. With u2 = 3, index 1 and a
+            ' _counter counts only slots that are not skipped. With phaseStep = 3, index 1 and a
             ' switchboard alone at 0, An goes 0 -> 3 -> 6 and 6 is returned.
             While _counter <= index
                 If _jump_over(An) Then
                     While _jump_over(An)
-                        An += u2
+                        An += phaseStep
                     End While
                 ElseIf _counter = index Then
                     Exit While
                 Else
-                    An += u2
+                    An += phaseStep
                     _counter += 1
                 End If
             End While
