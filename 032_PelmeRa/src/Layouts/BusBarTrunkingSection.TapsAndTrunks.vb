@@ -1044,13 +1044,13 @@ Namespace Layouts
         Public Function _cursor_placement_bt() As Drawing.Point Implements Primitives.BusBarTrunkingSectionOM._cursor_placement_bt
             ' The pixel position of the same reference point _reference_from_orientation uses.
             ' Converting to Drawing.Point rounds the coordinates.
-            Dim pixel As vdDocument, pixelMatrix As Matrix, _gp As gPoint, p0 As Object
+            Dim pixel As vdDocument, pixelMatrix As Matrix, _gp As gPoint, insertBox As Object
 
             pixel = Document
             pixelMatrix = pixel.World2PixelMatrix
             _gp = New gPoint
-            p0 = Internal._insert_box
-            pixelMatrix.TransformPt(New gPoint(p0.MidPoint.x, p0.Max.y, 0), _gp)
+            insertBox = Internal._insert_box
+            pixelMatrix.TransformPt(New gPoint(insertBox.MidPoint.x, insertBox.Max.y, 0), _gp)
 
             Return New Drawing.Point(_gp.x, _gp.y)
         End Function
@@ -1060,13 +1060,13 @@ Namespace Layouts
         ''' </summary>
         ''' <remarks></remarks>
         Public Function _cursor_placement_tb() As Drawing.Point Implements Primitives.BusBarTrunkingSectionOM._cursor_placement_tb
-            Dim pixel As vdDocument, pixelMatrix As Matrix, _gp As gPoint, p0 As Object
+            Dim pixel As vdDocument, pixelMatrix As Matrix, _gp As gPoint, insertBox As Object
 
             pixel = Document
             pixelMatrix = pixel.World2PixelMatrix
             _gp = New gPoint
-            p0 = Internal._insert_box
-            pixelMatrix.TransformPt(New gPoint(p0.MidPoint.x, p0.Min.y, 0), _gp)
+            insertBox = Internal._insert_box
+            pixelMatrix.TransformPt(New gPoint(insertBox.MidPoint.x, insertBox.Min.y, 0), _gp)
 
             Return New Drawing.Point(_gp.x, _gp.y)
         End Function
@@ -1076,13 +1076,13 @@ Namespace Layouts
         ''' </summary>
         ''' <remarks></remarks>
         Public Function _cursor_placement_lr() As Drawing.Point Implements Primitives.BusBarTrunkingSectionOM._cursor_placement_lr
-            Dim pixel As vdDocument, pixelMatrix As Matrix, _gp As gPoint, p0 As Object
+            Dim pixel As vdDocument, pixelMatrix As Matrix, _gp As gPoint, insertBox As Object
 
             pixel = Document
             pixelMatrix = pixel.World2PixelMatrix
             _gp = New gPoint
-            p0 = Internal._insert_box
-            pixelMatrix.TransformPt(New gPoint(p0.Max.x, p0.Midpoint.y, 0), _gp)
+            insertBox = Internal._insert_box
+            pixelMatrix.TransformPt(New gPoint(insertBox.Max.x, insertBox.Midpoint.y, 0), _gp)
             Return New Drawing.Point(_gp.x, _gp.y)
         End Function
 
@@ -1094,12 +1094,12 @@ Namespace Layouts
             Dim pixel As vdDocument, pixelMatrix As Matrix
 
             Dim _gp As gPoint
-            Dim p0 As Object
+            Dim insertBox As Object
             pixel = Document
             pixelMatrix = pixel.World2PixelMatrix
             _gp = New gPoint
-            p0 = Internal._insert_box
-            pixelMatrix.TransformPt(New gPoint(p0.Min.x, p0.Midpoint.y, 0), _gp)
+            insertBox = Internal._insert_box
+            pixelMatrix.TransformPt(New gPoint(insertBox.Min.x, insertBox.Midpoint.y, 0), _gp)
             Return New Drawing.Point(_gp.x, _gp.y)
         End Function
 
@@ -1264,8 +1264,8 @@ Namespace Layouts
 #Region "Labels"
 
         Public Sub _apply_section_label(_label As String) Implements BusBarTrunkingSectionOM._apply_section_label
-            Dim obj As db = TreeNode
-            obj.DescriptionNoPrefix = _label
+            Dim sectionNode As db = TreeNode
+            sectionNode.DescriptionNoPrefix = _label
             Call _general_label(_label)
         End Sub
 
