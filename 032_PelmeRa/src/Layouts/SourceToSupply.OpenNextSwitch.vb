@@ -196,7 +196,7 @@ Namespace Layouts
             End If
             MyBase._presentation_mode_mirror_post_op(_original)
             Dim _U = _switchboards
-            Dim U2 As SourceToSupply(Of SourceType, ContainerType)
+            Dim otherBoard As SourceToSupply(Of SourceType, ContainerType)
             Dim RC As RootContainer = _obtain_root_container()
             ' References are repaired first, so that the boards which share this board's state
             ' below receive the repaired values.
@@ -213,8 +213,8 @@ Namespace Layouts
             ' presentation copy keeps no live boards. The store length stays the same, and the
             ' count never goes below zero.
             For u = 0 To __switchboards._store.Length - 1
-                U2 = __switchboards._store(u)
-                If U2 IsNot Nothing AndAlso U2 IsNot Me AndAlso Not RC._is_presentation_copy(U2) Then
+                otherBoard = __switchboards._store(u)
+                If otherBoard IsNot Nothing AndAlso otherBoard IsNot Me AndAlso Not RC._is_presentation_copy(otherBoard) Then
                     __switchboards._store(u) = Nothing
                     __switchboards._modules(u) = Nothing
                     If __switchboards._count > 0 Then __switchboards._count -= 1
@@ -224,13 +224,13 @@ Namespace Layouts
             ' Every remaining board and both neighbours are made to share this board's containers
             ' and Ptrs.
             For u As Integer = 0 To _switchboards.Length - 1
-                U2 = _switchboards(u)
-                If U2 IsNot Nothing AndAlso U2 IsNot Me Then U2._point_to_same_objects(Me)
+                otherBoard = _switchboards(u)
+                If otherBoard IsNot Nothing AndAlso otherBoard IsNot Me Then otherBoard._point_to_same_objects(Me)
             Next
-            U2 = _switchboard_next._val
-            If U2 IsNot Nothing AndAlso U2 IsNot Me Then U2._point_to_same_objects(Me)
-            U2 = _switchboard_previous._val
-            If U2 IsNot Nothing AndAlso U2 IsNot Me Then U2._point_to_same_objects(Me)
+            otherBoard = _switchboard_next._val
+            If otherBoard IsNot Nothing AndAlso otherBoard IsNot Me Then otherBoard._point_to_same_objects(Me)
+            otherBoard = _switchboard_previous._val
+            If otherBoard IsNot Nothing AndAlso otherBoard IsNot Me Then otherBoard._point_to_same_objects(Me)
         End Sub
 
         Public Overrides Sub _presentation_mode_mirror_post_op_two(_original As CircuitOM) Implements Primitives.ComparableBaseOM._presentation_mode_mirror_post_op_two
