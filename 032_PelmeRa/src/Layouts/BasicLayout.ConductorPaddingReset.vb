@@ -167,9 +167,9 @@ Namespace Layouts
         ''' </summary>
         Function _off_pair(Of R As {New, Relative}, D As {New, Cumulative})(_t1 As Relative, _t2 As Relative) As gPoint
 
-            Dim t1 As New R()
+            Dim relativePivot As New R()
 
-            Dim t2 As New D()
+            Dim cumulativePivot As New D()
 
             Dim _t1_pX As Double = _t1._pX(1)
 
@@ -181,9 +181,9 @@ Namespace Layouts
 
             Dim _offset As gPoint
 
-            If _t1_pX <> 0 And _t1_pX = -t1._pX(1) Then
+            If _t1_pX <> 0 And _t1_pX = -relativePivot._pX(1) Then
 
-                _offset = t1._pivot(Me.BoundingBox)
+                _offset = relativePivot._pivot(Me.BoundingBox)
 
                 _offset = Me.Origin - _offset
 
@@ -191,9 +191,9 @@ Namespace Layouts
 
                 Return _offset
 
-            ElseIf _t1_pY <> 0 And _t1_pY = -t1._pY(1) Then
+            ElseIf _t1_pY <> 0 And _t1_pY = -relativePivot._pY(1) Then
 
-                _offset = t1._pivot(Me.BoundingBox)
+                _offset = relativePivot._pivot(Me.BoundingBox)
 
                 _offset = Me.Origin - _offset
 
@@ -201,9 +201,9 @@ Namespace Layouts
 
                 Return _offset
 
-            ElseIf _t1_pX <> 0 And _t1_pX = -t2._pX(1) Then
+            ElseIf _t1_pX <> 0 And _t1_pX = -cumulativePivot._pX(1) Then
 
-                _offset = t2._pivot(Me.BoundingBox, True)
+                _offset = cumulativePivot._pivot(Me.BoundingBox, True)
 
                 _offset = Me.Origin - _offset
 
@@ -211,9 +211,9 @@ Namespace Layouts
 
                 Return _offset
 
-            ElseIf _t1_pY <> 0 And _t1_pY = -t2._pY(1) Then
+            ElseIf _t1_pY <> 0 And _t1_pY = -cumulativePivot._pY(1) Then
 
-                _offset = t2._pivot(Me.BoundingBox, True)
+                _offset = cumulativePivot._pivot(Me.BoundingBox, True)
 
                 _offset = Me.Origin - _offset
 
@@ -221,9 +221,9 @@ Namespace Layouts
 
                 Return _offset
 
-            ElseIf _t2_pX <> 0 And _t2_pX = -t1._pX(1) Then
+            ElseIf _t2_pX <> 0 And _t2_pX = -relativePivot._pX(1) Then
 
-                _offset = t1._pivot(Me.BoundingBox)
+                _offset = relativePivot._pivot(Me.BoundingBox)
 
                 _offset = Me.Origin - _offset
 
@@ -231,9 +231,9 @@ Namespace Layouts
 
                 Return _offset
 
-            ElseIf _t2_pY <> 0 And _t2_pY = -t1._pY(1) Then
+            ElseIf _t2_pY <> 0 And _t2_pY = -relativePivot._pY(1) Then
 
-                _offset = t1._pivot(Me.BoundingBox)
+                _offset = relativePivot._pivot(Me.BoundingBox)
 
                 _offset = Me.Origin - _offset
 
@@ -241,9 +241,9 @@ Namespace Layouts
 
                 Return _offset
 
-            ElseIf _t2_pX <> 0 And _t2_pX = -t2._pX(1) Then
+            ElseIf _t2_pX <> 0 And _t2_pX = -cumulativePivot._pX(1) Then
 
-                _offset = t2._pivot(Me.BoundingBox, True)
+                _offset = cumulativePivot._pivot(Me.BoundingBox, True)
 
                 _offset = Me.Origin - _offset
 
@@ -251,9 +251,9 @@ Namespace Layouts
 
                 Return _offset
 
-            ElseIf _t2_pY <> 0 And _t2_pY = -t2._pY(1) Then
+            ElseIf _t2_pY <> 0 And _t2_pY = -cumulativePivot._pY(1) Then
 
-                _offset = t2._pivot(Me.BoundingBox, True)
+                _offset = cumulativePivot._pivot(Me.BoundingBox, True)
 
                 _offset = Me.Origin - _offset
 
@@ -318,9 +318,9 @@ Namespace Layouts
 
                     Dim _disable_layouts As Boolean = False
 
-                    Dim uid1, _new_layout_handler_after As Guid
+                    Dim layoutLockId, _new_layout_handler_after As Guid
 
-                    Dim uid2 As Guid
+                    Dim drawAboveLockId As Guid
 
                     ' Layout is suspended around the base assignment only when a layout is pending
                     ' on this board or its parent. It is not suspended while deserializing or in
@@ -329,11 +329,11 @@ Namespace Layouts
 
                         _disable_layouts = True
 
-                        uid1 = Me.DisableLayout
+                        layoutLockId = Me.DisableLayout
 
                         _new_layout_handler_after = Me.DisableLayoutHandlerAfter
 
-                        uid2 = Me.DisableRaiseDrawConductorAbove
+                        drawAboveLockId = Me.DisableRaiseDrawConductorAbove
 
                     End If
 
@@ -347,11 +347,11 @@ Namespace Layouts
 
                     If _disable_layouts Then
 
-                        Me.EnableLayout(uid1)
+                        Me.EnableLayout(layoutLockId)
 
                         Me.EnableLayoutHandlerAfter(_new_layout_handler_after)
 
-                        Me.EnableRaiseDrawConductorAbove(uid2)
+                        Me.EnableRaiseDrawConductorAbove(drawAboveLockId)
 
                     End If
 
@@ -411,7 +411,7 @@ Namespace Layouts
 
                     Me.EnableLayoutHandlerAfter(_new_layout_handler_after)
 
-                    Me.EnableRaiseDrawConductorAbove(uid2)
+                    Me.EnableRaiseDrawConductorAbove(drawAboveLockId)
 
                     Me.eh = False
 
