@@ -93,9 +93,9 @@ Namespace Layouts
         Public Overrides Sub _padding_adjustment_handler()
             Dim left_lower_modules As Integer = _obtain_lower_modules()
             ' Uses the larger module count of the two sides, so both sides get the same padding.
-            Dim nm1 As UInteger = Math.Max(_retrieve_number_of_modules(VDFTypes.FeederSide.One), _retrieve_number_of_modules(VDFTypes.FeederSide.Two))
-            Dim nm2 As UInteger = Math.Max(_find_number_of_switches(VDFTypes.FeederSide.One), _find_number_of_switches(VDFTypes.FeederSide.Two))
-            _set_padding_internal(nm1, nm1, left_lower_modules)
+            Dim maxModules As UInteger = Math.Max(_retrieve_number_of_modules(VDFTypes.FeederSide.One), _retrieve_number_of_modules(VDFTypes.FeederSide.Two))
+            Dim maxSwitches As UInteger = Math.Max(_find_number_of_switches(VDFTypes.FeederSide.One), _find_number_of_switches(VDFTypes.FeederSide.Two))
+            _set_padding_internal(maxModules, maxModules, left_lower_modules)
         End Sub
 
         ''' <summary>
