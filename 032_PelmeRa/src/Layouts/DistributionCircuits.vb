@@ -87,14 +87,14 @@ Namespace Layouts
         ''' </summary>
         Protected Overrides Sub _ReorientateDependent(who As Primitives.CircuitOM, index As UInt32)
             If Not who.NoLayoutDependents Then
-                Dim who1 As LayoutOM = TryCast(who, LayoutOM)
+                Dim whoLayout As LayoutOM = TryCast(who, LayoutOM)
                 ' Circuits that are not LayoutOM ignore RetainOrientation and always lay out
                 ' against the internal ECS matrix on side One.
-                If who1 Is Nothing Then
+                If whoLayout Is Nothing Then
                     who.LayoutDependentFigure(Me.Internal.ECSMatrix, VDFTypes.FeederSide.One)
                 Else
                     ' An acting extension is reoriented even when RetainOrientation is set.
-                    If (Not who.RetainOrientation) OrElse who1._acting_extension Then
+                    If (Not who.RetainOrientation) OrElse whoLayout._acting_extension Then
                         If TypeOf who.TreeNode Is ElectricalOMCommon.db Then
                             Dim cable As ElectricalOMCommon.db = who.TreeNode
 
