@@ -103,8 +103,8 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
             If s Is Nothing OrElse s Is Me OrElse Not s.IsCoupled Then Return False
             Dim p = TryCast(Me.TreeNode.Parent.Tag, SingleSourceOM)
             If p Is Nothing Then Return False
-            Dim p1 = TryCast(p.Internal, PowerSource)
-            Return p1 IsNot Nothing AndAlso p1.visibility = vdFigure.VisibilityEnum.Invisible
+            Dim parentSource = TryCast(p.Internal, PowerSource)
+            Return parentSource IsNot Nothing AndAlso parentSource.visibility = vdFigure.VisibilityEnum.Invisible
         Catch
             Return False
         End Try
