@@ -324,10 +324,10 @@ Namespace Layouts
         Protected Sub _add_extension_board_node(_db As ElectricalOMCommon.db)
             Dim _root_container As RootContainer = Me._obtain_root_container
             Dim _new_extension_board As LayoutOM
-            Dim _old_layout1 As Guid = Me.DisableLayout
+            Dim _old_layout As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
-            Dim _old_layout3 As Guid = Me.DisableLayoutHandlerAfter
-            Dim _old_regrow4 As Guid = Me.DisableRegrow
+            Dim _old_layout_handler_after As Guid = Me.DisableLayoutHandlerAfter
+            Dim _old_regrow As Guid = Me.DisableRegrow
             Dim _index As UInt32 = Me._find_real_index_from_node_index(_db, Me._source.TreeNode)
             Dim _new_extension_board_temp = Me.Extend("bar", _index, _db)
             _new_extension_board = _new_extension_board_temp
@@ -336,15 +336,15 @@ Namespace Layouts
             Call _new_extension_board_temp._general_label(_db.getDescriptionForSchematic(False, False))
             ' Regrow is turned back on before Modules is set, so the size change can regrow the
             ' ways. The board's own layout handler is held off meanwhile.
-            Me.EnableRegrow(_old_regrow4)
-            Dim _old_layout5 As Guid = _new_extension_board.DisableLayoutHandlerAfter
+            Me.EnableRegrow(_old_regrow)
+            Dim _old_child_handler_after As Guid = _new_extension_board.DisableLayoutHandlerAfter
             ' Module count is ways times type. For example, 12 ways with type 3 give 36 modules.
             DirectCast(_new_extension_board_temp, GroupOM).Modules = _db.ways_value * _db.type
             ' And evaluates both operands. The compacted-mode reset is skipped while copying.
             If Me.CompactedMode And Not Me.Copying Then
                 Call Me._reset_connections_from_phase(Me._internal_index(_index), _new_extension_board_temp.Phase, Me._side(_index))
             End If
-            _new_extension_board.EnableLayoutHandlerAfter(_old_layout5)
+            _new_extension_board.EnableLayoutHandlerAfter(_old_child_handler_after)
 
             ' Protective devices are installed at the board's real index only after the board
             ' occupies it.
@@ -354,12 +354,12 @@ Namespace Layouts
             Call DirectCast(_new_extension_board_temp, GroupOM).Source.IncomerIsolatorHandler
             Call DirectCast(_new_extension_board_temp, GroupOM).Source.IncomerEarthHandler
             Call DirectCast(_new_extension_board_temp, GroupOM).Source.IncomerSCHandler
-            Me.EnableLayout(_old_layout1)
+            Me.EnableLayout(_old_layout)
             Me.EnableRaiseNeedLayout(_old_raise_need_layout)
             ' The layout handler is re-enabled only after this layout run, so the handler does not
             ' fire for it.
             Call Me._RunLayout(Me._side(_index), True)
-            Me.EnableLayoutHandlerAfter(_old_layout3)
+            Me.EnableLayoutHandlerAfter(_old_layout_handler_after)
             Call Me.RaiseNeedLayout()
         End Sub
         ''' <summary>
@@ -368,58 +368,58 @@ Namespace Layouts
         ''' </summary>
         Protected Sub _add_floading_circuit_node(_db As ElectricalOMCommon.element)
             Dim _root_container As RootContainer = Me._obtain_root_container
-            Dim _old_layout1 As Guid = Me.DisableLayout
+            Dim _old_layout As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
-            Dim _old_layout3 As Guid = Me.DisableLayoutHandlerAfter
-            Dim _old_regrow4 As Guid = Me.DisableRegrow
+            Dim _old_layout_handler_after As Guid = Me.DisableLayoutHandlerAfter
+            Dim _old_regrow As Guid = Me.DisableRegrow
             Dim _index As UInt32 = Me._find_real_index_from_node_index(_db, Me._source.TreeNode)
             Dim _new_extension_board_temp As Object = Me.InstallFloadingLoad(_db.TypeElement.SymbolName, _index, _db)
             Dim _new_extension_board As LayoutOM = _new_extension_board_temp
             Call _new_extension_board_temp._conductor_label(_db.CableLabelForSchematic)
             Call _new_extension_board_temp._general_label(_db.getDescriptionForSchematic(False, False))
-            Me.EnableRegrow(_old_regrow4)
-            Dim _old_layout5 As Guid = _new_extension_board.DisableLayoutHandlerAfter
+            Me.EnableRegrow(_old_regrow)
+            Dim _old_child_handler_after As Guid = _new_extension_board.DisableLayoutHandlerAfter
 
             DirectCast(_new_extension_board_temp, GroupOM).Modules = _db.type
-            _new_extension_board.EnableLayoutHandlerAfter(_old_layout5)
+            _new_extension_board.EnableLayoutHandlerAfter(_old_child_handler_after)
 
             Call Me._install_protective_device_rcd(_db, _index)
             Call Me._install_protective_device_cpd(_db, _index)
             Call DirectCast(_new_extension_board_temp, GroupOM).Source.IncomerIsolatorHandler
             Call _new_extension_board.ShowConductor(Me.TreeNode)
-            Me.EnableLayout(_old_layout1)
+            Me.EnableLayout(_old_layout)
             Me.EnableRaiseNeedLayout(_old_raise_need_layout)
             Call Me._RunLayout(Me._side(_index), True)
-            Me.EnableLayoutHandlerAfter(_old_layout3)
+            Me.EnableLayoutHandlerAfter(_old_layout_handler_after)
             Call Me.RaiseNeedLayout()
         End Sub
 
         Protected Sub _add_motor_starter_node(_db As ElectricalOMCommon.db)
             Dim _root_container As RootContainer = Me._obtain_root_container
             Dim _new_motor_starter As LayoutOM
-            Dim _old_layout1 As Guid = Me.DisableLayout
+            Dim _old_layout As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
-            Dim _old_layout3 As Guid = Me.DisableLayoutHandlerAfter
-            Dim _old_regrow4 As Guid = Me.DisableRegrow
+            Dim _old_layout_handler_after As Guid = Me.DisableLayoutHandlerAfter
+            Dim _old_regrow As Guid = Me.DisableRegrow
             Dim _index As UInt32 = Me._find_real_index_from_node_index(_db, Me._source.TreeNode)
             Dim _new_motor_starter_temp = Me.InstallMotorStarter("7C856CD2D030981BE4C8CA11", _index, _db)
             _new_motor_starter = _new_motor_starter_temp
             Call _new_motor_starter_temp._conductor_label(_db.CableLabelForSchematic)
             Call _new_motor_starter_temp._general_label(_db.getDescriptionForSchematic(False, False))
-            Me.EnableRegrow(_old_regrow4)
-            Dim _old_layout5 As Guid = _new_motor_starter.DisableLayoutHandlerAfter
+            Me.EnableRegrow(_old_regrow)
+            Dim _old_child_handler_after As Guid = _new_motor_starter.DisableLayoutHandlerAfter
 
             DirectCast(_new_motor_starter_temp, GroupOM).Modules = _db.type
-            _new_motor_starter.EnableLayoutHandlerAfter(_old_layout5)
+            _new_motor_starter.EnableLayoutHandlerAfter(_old_child_handler_after)
 
             Call Me._install_protective_device_rcd(_db, _index)
             Call Me._install_protective_device_cpd(_db, _index)
             Call DirectCast(_new_motor_starter_temp, GroupOM).Source.IncomerIsolatorHandler
             Call _new_motor_starter.ShowConductor(Me.TreeNode)
-            Me.EnableLayout(_old_layout1)
+            Me.EnableLayout(_old_layout)
             Me.EnableRaiseNeedLayout(_old_raise_need_layout)
             Call Me._RunLayout(Me._side(_index), True)
-            Me.EnableLayoutHandlerAfter(_old_layout3)
+            Me.EnableLayoutHandlerAfter(_old_layout_handler_after)
             Call Me.RaiseNeedLayout()
         End Sub
         ''' <summary>
@@ -428,9 +428,9 @@ Namespace Layouts
         ''' </summary>
         Protected Sub _add_transformer_node(_db As ElectricalOMCommon.db)
             Dim _root_container As RootContainer = Me._obtain_root_container
-            Dim _old_layout1 As Guid = Me.DisableLayout
+            Dim _old_layout As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
-            Dim _old_layout3 As Guid = Me.DisableLayoutHandlerAfter
+            Dim _old_layout_handler_after As Guid = Me.DisableLayoutHandlerAfter
             Dim _index As UInt32 = Me._find_real_index_from_node_index(_db, Me._source.TreeNode)
             Dim _transformer_temp As Object
             If _db._TransformerDC Then
@@ -449,10 +449,10 @@ Namespace Layouts
             Call Me._install_protective_device_rcd(_db, _index)
             Call Me._install_protective_device_cpd(_db, _index)
             Call DirectCast(_transformer_temp, GroupOM).Source.IncomerIsolatorHandler
-            Me.EnableLayout(_old_layout1)
+            Me.EnableLayout(_old_layout)
             Me.EnableRaiseNeedLayout(_old_raise_need_layout)
             Call Me._RunLayout(Me._side(_index), True)
-            Me.EnableLayoutHandlerAfter(_old_layout3)
+            Me.EnableLayoutHandlerAfter(_old_layout_handler_after)
             Call Me.RaiseNeedLayout()
         End Sub
         ''' <summary>
@@ -461,9 +461,9 @@ Namespace Layouts
         ''' </summary>
         Protected Sub _add_junctionbox_node(_db As ElectricalOMCommon.db)
             Dim _root_container As RootContainer = Me._obtain_root_container
-            Dim _old_layout1 As Guid = Me.DisableLayout
+            Dim _old_layout As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
-            Dim _old_layout3 As Guid = Me.DisableLayoutHandlerAfter
+            Dim _old_layout_handler_after As Guid = Me.DisableLayoutHandlerAfter
             Dim _index As UInt32 = Me._find_real_index_from_node_index(_db, Me._source.TreeNode)
             Dim junctionbox_type As String = "JunctionBox"
             If _db.StreetLight Then
@@ -480,10 +480,10 @@ Namespace Layouts
             Call Me._install_protective_device_cpd(_db, _index)
             Call DirectCast(_junctionbox_temp, GroupOM).Source.IncomerIsolatorHandler
             Call _junctionbox.ShowConductor(Me.TreeNode)
-            Me.EnableLayout(_old_layout1)
+            Me.EnableLayout(_old_layout)
             Me.EnableRaiseNeedLayout(_old_raise_need_layout)
             Call Me._RunLayout(Me._side(_index), True)
-            Me.EnableLayoutHandlerAfter(_old_layout3)
+            Me.EnableLayoutHandlerAfter(_old_layout_handler_after)
             Call Me.RaiseNeedLayout()
         End Sub
 
@@ -492,9 +492,9 @@ Namespace Layouts
         ''' </summary>
         Protected Sub _add_UPS_node(_db As ElectricalOMCommon.db)
             Dim _root_container As RootContainer = Me._obtain_root_container
-            Dim _old_layout1 As Guid = Me.DisableLayout
+            Dim _old_layout As Guid = Me.DisableLayout
             Dim _old_raise_need_layout As Guid = Me.DisableRaiseNeedLayout
-            Dim _old_layout3 As Guid = Me.DisableLayoutHandlerAfter
+            Dim _old_layout_handler_after As Guid = Me.DisableLayoutHandlerAfter
             Dim _index As UInt32 = Me._find_real_index_from_node_index(_db, Me._source.TreeNode)
             Dim _ups_temp As Object = Me.InstallJunctionBox("UPS", _index, _db)
             Dim _ups As LayoutOM = _ups_temp
@@ -504,10 +504,10 @@ Namespace Layouts
             Call Me._install_protective_device_cpd(_db, _index)
             Call DirectCast(_ups_temp, GroupOM).Source.IncomerIsolatorHandler
             Call _ups.ShowConductor(Me.TreeNode)
-            Me.EnableLayout(_old_layout1)
+            Me.EnableLayout(_old_layout)
             Me.EnableRaiseNeedLayout(_old_raise_need_layout)
             Call Me._RunLayout(Me._side(_index), True)
-            Me.EnableLayoutHandlerAfter(_old_layout3)
+            Me.EnableLayoutHandlerAfter(_old_layout_handler_after)
             Call Me.RaiseNeedLayout()
         End Sub
         ''' <summary>
