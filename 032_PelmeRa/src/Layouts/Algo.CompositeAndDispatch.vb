@@ -207,27 +207,27 @@ Partial Public Class Algo
             _NTNOCHANGE(_info)
         End Sub
         Public Shared Sub _CHANGE_TO_W(_info As _conductor_information)
-            Dim _ci_7 = _info._element
-            Primary.NotifyWest(_ci_7)
-            _ci_7.Terminal(_info._internal_source)
-            _ci_7.Update()
+            Dim _turned_element = _info._element
+            Primary.NotifyWest(_turned_element)
+            _turned_element.Terminal(_info._internal_source)
+            _turned_element.Update()
             ' The element must be a GroupOM. Rearrangement is requested only after the side,
             ' terminal and update are applied.
-            CType(_ci_7, GroupOM).NeedsRearrangement()
+            CType(_turned_element, GroupOM).NeedsRearrangement()
         End Sub
         Public Shared Sub _CHANGE_TO_E(_info As _conductor_information)
-            Dim _ci_7 = _info._element
-            Primary.NotifyEast(_ci_7)
-            _ci_7.Terminal(_info._internal_source)
-            _ci_7.Update()
-            CType(_ci_7, GroupOM).NeedsRearrangement()
+            Dim _turned_element = _info._element
+            Primary.NotifyEast(_turned_element)
+            _turned_element.Terminal(_info._internal_source)
+            _turned_element.Update()
+            CType(_turned_element, GroupOM).NeedsRearrangement()
         End Sub
         Public Shared Sub _CHANGE_TO_S(_info As _conductor_information)
-            Dim _ci_7 = _info._element
-            Primary.NotifySouth(_ci_7)
-            _ci_7.Terminal(_info._internal_source)
-            _ci_7.Update()
-            CType(_ci_7, GroupOM).NeedsRearrangement()
+            Dim _turned_element = _info._element
+            Primary.NotifySouth(_turned_element)
+            _turned_element.Terminal(_info._internal_source)
+            _turned_element.Update()
+            CType(_turned_element, GroupOM).NeedsRearrangement()
         End Sub
     End Class
 
