@@ -898,9 +898,7 @@ Namespace Layouts
             Dim _supply_selector As New SupplySelector(AddressOf TryCloseCoupler, _applicable_boards.ToArray(), "Coupled Switchboard Supply Selection", False)
 
             ' True only when the user confirmed the selector with OK.
-            Dim _eligibility As Boolean = CType(_supply_selector, Form).DialogResult = System.Windows.Forms.DialogResult.OK
-
-            Return _eligibility
+            Return CType(_supply_selector, Form).DialogResult = System.Windows.Forms.DialogResult.OK
 
         End Function
 
