@@ -292,9 +292,7 @@ Namespace Layouts
         End Sub
         Protected Function _condition_not_to_draw_conductor_for_presentation_mode(_supply As CircuitOM) As Boolean
             ' This returns False for every supply, so it never excludes one from drawing.
-            Dim _result As Boolean = False
-
-            Return _result
+            Return False
         End Function
         ''' <summary>
         ''' The result runs from the furthest-left board to this one, because the previous chain is
