@@ -247,9 +247,9 @@ x:
             Public Shared Sub _Layout(atom As CircuitOM, _source As Object, _groupbox As Box, pX As Double, pY As Double)
 
                 ' The position before the move, kept to record the displacement.
-                Dim p9 As New gPoint(atom(False))
+                Dim oldPosition As New gPoint(atom(False))
 
-                Dim r08 As New gPoint(Primary.ProjectX(1), Primary.ProjectY(1), 0)
+                Dim primaryStep As New gPoint(Primary.ProjectX(1), Primary.ProjectY(1), 0)
 
                 Dim p000, p001, p101 As gPoint
 
@@ -272,9 +272,9 @@ x:
                 p000 = p001
 
                 ' Adds one primary step on top of the atom's offset from its pivot.
-                p000.x += r08.x
+                p000.x += primaryStep.x
 
-                p000.y += r08.y
+                p000.y += primaryStep.y
 
                 p101 = _source.Way(0)
 
@@ -290,7 +290,7 @@ x:
 
                 Dim p110 = db + p101 + p000 + p111
 
-                Dim dopos = p110 - p9
+                Dim dopos = p110 - oldPosition
 
                 atom(False) = p110
 
@@ -302,11 +302,11 @@ x:
 
                 ' Shifts the atom so its _reterminal lands on the source's first way point. The
                 ' displacement equals that shift.
-                Dim p05 = CType(_source.Way(0), gPoint) - CType(atom.Internal._reterminal, gPoint)
+                Dim reterminalShift = CType(_source.Way(0), gPoint) - CType(atom.Internal._reterminal, gPoint)
 
-                atom(False) += p05
+                atom(False) += reterminalShift
 
-                atom.Displacement(False) = p05
+                atom.Displacement(False) = reterminalShift
 
             End Sub
 
@@ -437,17 +437,17 @@ x:
 
             Public Shared Function _alignment(_box As Box, max As gPoint, Optional term As Boolean = False) As gPoint
 
-                Dim box0
+                Dim boxAnchor
 
                 If Not term Then
-                    box0 = Primary.OriginPoint(_box)
+                    boxAnchor = Primary.OriginPoint(_box)
                 Else
-                    box0 = Primary.TerminalPoint(_box)
+                    boxAnchor = Primary.TerminalPoint(_box)
                 End If
 
                 ' Offset from the box's origin or terminal to the extreme, weighted by RouteLead.
-                ' With max.x 100, box0.x 80 and RouteLeadX 1, the x offset is 20.
-                Return New gPoint(RouteLeadX * (max.x - box0.x), RouteLeadY * (max.y - box0.y), 0)
+                ' With max.x 100, boxAnchor.x 80 and RouteLeadX 1, the x offset is 20.
+                Return New gPoint(RouteLeadX * (max.x - boxAnchor.x), RouteLeadY * (max.y - boxAnchor.y), 0)
 
             End Function
 
