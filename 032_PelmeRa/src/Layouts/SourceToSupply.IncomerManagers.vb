@@ -69,7 +69,7 @@ Namespace Layouts
                 If d Is Nothing Then
                     install_next(_inc)
                 Else
-                    install_device_next_at(CType(_inc, Incomer), CType(d, UInteger))
+                    install_device_next_at(_inc, CType(d, UInteger))
                 End If
             Else
                 remove_delegate(d, r)
@@ -125,7 +125,7 @@ Namespace Layouts
                 If d Is Nothing Then
                     install_next(ic)
                 Else
-                    install_device_next_at(CType(ic, RCD), CType(d, UInteger))
+                    install_device_next_at(ic, CType(d, UInteger))
                 End If
             Else
                 remove_delegate(d, r)
