@@ -99,7 +99,7 @@ Namespace Layouts
                     For Each _t In _l_tns
                         If _t.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                             Dim _db As DistributionBoard = _t
-                            For Each _element In CType(_db, DistributionBoard).Nodes
+                            For Each _element In _db.Nodes
                                 If CType(_element, element).TreeNodeType = TreeNode.EnumTreeNodeType.element Then
                                     If CType(_element, element).TypeElement.IsPFC Then
                                         _tot_pfc += 1
