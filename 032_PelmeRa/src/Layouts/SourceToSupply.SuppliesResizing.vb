@@ -228,10 +228,10 @@ Namespace Layouts
                     _switchboards._resize(CUInt(to_resize))
                     _resize_references(CUInt(to_resize))
                 Else
-                    _resize_supply_container(CUInt(u) + 1)
-                    _resize_supplies_indices(CUInt(u) + 1)
-                    _switchboards._resize(CUInt(u) + 1)
-                    _resize_references(CUInt(u) + 1)
+                    _resize_supply_container(u + 1)
+                    _resize_supplies_indices(u + 1)
+                    _switchboards._resize(u + 1)
+                    _resize_references(u + 1)
                 End If
 
             End If
@@ -270,7 +270,7 @@ Namespace Layouts
             ' A fresh unique id keeps the copied node from sharing an id with its source.
             ElectricalOMCommon.Functions._apply_unique_id(CType(_source_node, Object))
             _result.TreeNode = _source_node
-            CType(_source_node, Tree.TreeNode).ExtendedTag = _result
+            _source_node.ExtendedTag = _result
 
 
             ' The Document is assigned while the new board's supply-document lock is held.
