@@ -225,12 +225,12 @@ Namespace Layouts
                     ' CType throws if the active board's node is not a DistributionBoard.
                     Dim c = CType(ActiveSwitchboard.TreeNode, DistributionBoard)._ParallelSwitches
                     If c IsNot Nothing AndAlso c.Count > 1 Then
-                        Dim _dummy As New List(Of CircuitOM)
+                        Dim _visited_boards As New List(Of CircuitOM)
                         For Each upper In allCoupled
                             If upper IsNot Me Then
                                 For Each item As LayoutOM In upper.Switchboards
-                                    If Not _dummy.Contains(item) Then
-                                        _dummy.Add(item)
+                                    If Not _visited_boards.Contains(item) Then
+                                        _visited_boards.Add(item)
                                         Dim internal = item
                                         If TypeOf item Is SourceToSupply(Of SourceType, ContainerType) Then
                                             Dim i = CType(item, SourceToSupply(Of SourceType, ContainerType))
