@@ -286,9 +286,9 @@ Namespace Layouts
 
             ' Only when no tie feeding device is shown does the base handling run. True selects
             ' the CPD case here, and False is passed for RCDs in the handler below.
-            Dim _temp As Boolean = Me._show_tie_feeding_device(node, True)
+            Dim _tie_device_shown As Boolean = Me._show_tie_feeding_device(node, True)
 
-            If _temp = False Then
+            If _tie_device_shown = False Then
 
                 Call MyBase._handle_cpd_from_source(node)
 
@@ -350,9 +350,9 @@ Namespace Layouts
 
             End If
 
-            Dim _temp As Boolean = Me._show_tie_feeding_device(node, False)
+            Dim _tie_device_shown As Boolean = Me._show_tie_feeding_device(node, False)
 
-            If _temp = False Then
+            If _tie_device_shown = False Then
 
                 Call MyBase._handle_rcd_from_source(node)
 
