@@ -18,14 +18,14 @@ Namespace Layouts
 #Region "Functions Handles"
         Protected Overrides Sub _force_normal_layout_post_op()
 
-            Dim tmp_group As LayoutOM = _effective_group()
-            Dim tmp = _obtain_upstream_db()
-            Dim tmp_db As LeveledOM = TryCast(tmp, LeveledOM)
-            If tmp_group IsNot Nothing Then
-                If tmp_db IsNot Nothing Then
+            Dim effective_group As LayoutOM = _effective_group()
+            Dim upstream_db = _obtain_upstream_db()
+            Dim leveled_upstream As LeveledOM = TryCast(upstream_db, LeveledOM)
+            If effective_group IsNot Nothing Then
+                If leveled_upstream IsNot Nothing Then
                     ' Untethering only happens when there is an effective group and the upstream
                     ' DB is leveled with at least one level.
-                    If tmp_db.NumberOfLevels > 0 Then
+                    If leveled_upstream.NumberOfLevels > 0 Then
                         _handle_untether_internal()
                     End If
                 End If
