@@ -67,22 +67,22 @@ Namespace Layouts
         Public Overridable Sub _add_conductors_below(_box As MiviTro.Geometry.Box) Implements LayoutOM._add_conductors_below
             Dim rootContainer = _obtain_root_container()
             If rootContainer IsNot Nothing Then
-                Dim L = rootContainer._below_groups_restricted(Me)
-                Dim kk As New List(Of CircuitOM)
-                For Each k In L
+                Dim belowGroups = rootContainer._below_groups_restricted(Me)
+                Dim excludedGroups As New List(Of CircuitOM)
+                For Each k In belowGroups
                     Dim cr As CircuitOM = CType(k, CircuitOM)
                     Dim scr As SwitchBoardOM = TryCast(cr, SwitchBoardOM)
                     If scr IsNot Nothing AndAlso (Not scr._is_central OrElse cr.IsManualMode) Then
-                        kk.Add(cr)
-                        Dim L2 = rootContainer._below_groups_restricted(cr)
-                        For Each k2 In L2
-                            kk.Add(CType(k2, CircuitOM))
+                        excludedGroups.Add(cr)
+                        Dim belowSwitchboard = rootContainer._below_groups_restricted(cr)
+                        For Each k2 In belowSwitchboard
+                            excludedGroups.Add(CType(k2, CircuitOM))
                         Next
                     End If
                 Next
-                For Each k As Object In L
+                For Each k As Object In belowGroups
                     ' This layout's own conductors are not added here.
-                    If k IsNot Me AndAlso Not kk.Contains(CType(k, CircuitOM)) Then
+                    If k IsNot Me AndAlso Not excludedGroups.Contains(CType(k, CircuitOM)) Then
                         k._add_conductors_below_internal(_box)
                     End If
                 Next
