@@ -241,24 +241,24 @@ Namespace Layouts
         ''' </summary>
         Function getThePatentCoupledSwitchboard() As SwitchBoardOM
 
-            Dim f As List(Of SwitchBoardOM) = New List(Of SwitchBoardOM)
+            Dim coupledBoards As List(Of SwitchBoardOM) = New List(Of SwitchBoardOM)
             Dim reachedLeft As Boolean = False
-            Me._optain_all_coupled_switchboards(f, reachedLeft, True)
+            Me._optain_all_coupled_switchboards(coupledBoards, reachedLeft, True)
 
-            Dim c As CircuitOM = Me
+            Dim parentBoard As CircuitOM = Me
             If TypeOf Me.ActiveSupply Is SwitchBoardOM Then
-                Dim d As CircuitOM = CType(Me.ActiveSupply, CircuitOM)
-                Do While f.Contains(CType(d, SwitchBoardOM))
-                    c = d
-                    If Not TypeOf CType(d, SwitchBoardOM).ActiveSupply Is SwitchBoardOM Then
+                Dim supplyBoard As CircuitOM = CType(Me.ActiveSupply, CircuitOM)
+                Do While coupledBoards.Contains(CType(supplyBoard, SwitchBoardOM))
+                    parentBoard = supplyBoard
+                    If Not TypeOf CType(supplyBoard, SwitchBoardOM).ActiveSupply Is SwitchBoardOM Then
                         Exit Do
                     End If
-                    d = CType(CType(d, SwitchBoardOM).ActiveSupply, CircuitOM)
+                    supplyBoard = CType(CType(supplyBoard, SwitchBoardOM).ActiveSupply, CircuitOM)
                 Loop
 
             End If
 
-            Return CType(c, SwitchBoardOM)
+            Return CType(parentBoard, SwitchBoardOM)
 
 
         End Function
@@ -270,8 +270,8 @@ Namespace Layouts
         Public Overrides Property Source As Object
             Get
 
-                Dim o As SwitchBoardOM = ActiveSwitchboard
-                If o Is Me Or o Is Nothing Then
+                Dim activeBoard As SwitchBoardOM = ActiveSwitchboard
+                If activeBoard Is Me Or activeBoard Is Nothing Then
                     Return MyBase.Source
                 Else
                     Return Me.ActiveSwitchboard.Source
@@ -290,16 +290,16 @@ Namespace Layouts
         ''' </summary>
         Default Public Overrides Property Conductor(ByVal index As UInt32) As ConductorOM
             Get
-                Dim o As SwitchBoardOM = Me.ActiveSwitchboard
-                If Not Me.ActiveSwitchboard Is Nothing AndAlso Not o Is Me Then
+                Dim activeBoard As SwitchBoardOM = Me.ActiveSwitchboard
+                If Not Me.ActiveSwitchboard Is Nothing AndAlso Not activeBoard Is Me Then
                     Return Me.ActiveSwitchboard.Conductor(index)
                 Else
                     Return MyBase.Conductor(index)
                 End If
             End Get
             Set(ByVal value As ConductorOM)
-                Dim o As SwitchBoardOM = Me.ActiveSwitchboard
-                If Not Me.ActiveSwitchboard Is Nothing AndAlso Not o Is Me Then
+                Dim activeBoard As SwitchBoardOM = Me.ActiveSwitchboard
+                If Not Me.ActiveSwitchboard Is Nothing AndAlso Not activeBoard Is Me Then
                     Me.ActiveSwitchboard.Source.Conductor(index) = value
                 Else
                     Me._check_undo()
@@ -310,9 +310,9 @@ Namespace Layouts
 
         Public Overrides ReadOnly Property ConductorArray As ConductorOM()
             Get
-                Dim o As SwitchBoardOM = Me.ActiveSwitchboard
-                If Not Me.ActiveSwitchboard Is Nothing AndAlso Not o Is Me Then
-                    Return o.ConductorArray
+                Dim activeBoard As SwitchBoardOM = Me.ActiveSwitchboard
+                If Not Me.ActiveSwitchboard Is Nothing AndAlso Not activeBoard Is Me Then
+                    Return activeBoard.ConductorArray
                 Else
                     Return MyBase.ConductorArray
                 End If
@@ -323,12 +323,12 @@ Namespace Layouts
 
         Public Overrides Property Internal As Object
             Get
-                Dim o As SwitchBoardOM = Me.ActiveSwitchboard
-                If o Is Me Or o Is Nothing Then
+                Dim activeBoard As SwitchBoardOM = Me.ActiveSwitchboard
+                If activeBoard Is Me Or activeBoard Is Nothing Then
                     Return MyBase.Internal
                 Else
 
-                    Return o.Internal
+                    Return activeBoard.Internal
                 End If
             End Get
             Set(value As Object)
