@@ -142,11 +142,11 @@ LAYOUT:
             'CHANGE 2021.11.11
             If Me._force_non_possition_locked OrElse Not Algo._possition_locked Then GoTo OUT
 
-            Dim box2 As New Box(Me.Internal._insert.BoundingBox)
+            Dim insertBounds As New Box(Me.Internal._insert.BoundingBox)
             _ecs = Me.Internal.ECSMatrix
-            box2.TransformBy(_ecs)
-            Dim X As Double = box2.Width
-            Dim Y As Double = box2.Height
+            insertBounds.TransformBy(_ecs)
+            Dim X As Double = insertBounds.Width
+            Dim Y As Double = insertBounds.Height
 
             Dim _width_to_add_neg_extra As Double = Me.Internal._width_extra_applied - _width_to_remove_extra
             Dim m As Matrix = Me.Internal.ECSMatrix.Clone
