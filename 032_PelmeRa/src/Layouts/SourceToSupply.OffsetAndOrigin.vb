@@ -38,10 +38,10 @@ Namespace Layouts
                 If Not root_container._changing_active_supply Then
                     _check_undo()
                     Dim previous As SwitchBoardOM = _get_active_previous()
-                    Dim oo As SwitchBoardOM = _get_active_next()
+                    Dim followingBoard As SwitchBoardOM = _get_active_next()
                     If where Is previous Then
                         _remove_previous_switchboard_internal()
-                    ElseIf where Is oo Then
+                    ElseIf where Is followingBoard Then
                         _remove_next_switchboard_internal(False)
                     End If
                 End If
