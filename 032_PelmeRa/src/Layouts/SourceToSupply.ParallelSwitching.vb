@@ -32,16 +32,16 @@ Namespace Layouts
 
 
             If Not TypeOf Me Is SwitchBoardOM Then Return Nothing
-            Dim Me_I As SwitchBoardOM = Me
+            Dim thisBoard As SwitchBoardOM = Me
             Dim parallelsfed As New Dictionary(Of db, supply)
             Dim processedcircuits As New List(Of CircuitOM)
-            For Each switchboard As SwitchBoardOM In Me_I.Switchboards
-                If switchboard Is Me_I Then Continue For
+            For Each switchboard As SwitchBoardOM In thisBoard.Switchboards
+                If switchboard Is thisBoard Then Continue For
                 processedcircuits.Add(switchboard)
                 'check to see if its a source connected to a switchboard
-                If TypeOf Me_I.Supplies.Item(Me_I.Switchboards.IndexOf(switchboard)).TreeNode Is supply Then
-                    If parallelsources.Contains(Me_I.Supplies.Item(Me_I.Switchboards.IndexOf(switchboard)).TreeNode) Then
-                        parallelsfed.Add(switchboard.TreeNode, Me_I.Supplies.Item(Me_I.Switchboards.IndexOf(switchboard)).TreeNode)
+                If TypeOf thisBoard.Supplies.Item(thisBoard.Switchboards.IndexOf(switchboard)).TreeNode Is supply Then
+                    If parallelsources.Contains(thisBoard.Supplies.Item(thisBoard.Switchboards.IndexOf(switchboard)).TreeNode) Then
+                        parallelsfed.Add(switchboard.TreeNode, thisBoard.Supplies.Item(thisBoard.Switchboards.IndexOf(switchboard)).TreeNode)
                     End If
                 End If
             Next
