@@ -214,15 +214,15 @@ Namespace Layouts
       Dim points As New List(Of gPoint)
       Dim end_point, start_point, end_point_difference As gPoint
       Dim idxs() As UInt32
-      Dim tmep As UInt32
+      Dim saved_index As UInt32
       Dim _way As CircuitOM
 
-      tmep = _index
+      saved_index = _index
 
       _way = _find_element_from_way(_index, _index_offset, Me.Atoms)
 
       If _way Is Nothing Then
-        _index = tmep
+        _index = saved_index
         _way = _find_element_from_way(_index, _index_offset, Me.AllSwitchboards)
       End If
 
