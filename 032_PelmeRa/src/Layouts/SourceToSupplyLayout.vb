@@ -144,8 +144,8 @@ Namespace Layouts
             Else
                 ' The other board must be a SourceToSupply with the same type arguments, since the
                 ' conversion throws otherwise.
-                Dim og As SourceToSupply(Of SourceType, ContainerType) = _other_board
-                _make_open_internal(og, 0)
+                Dim typedOther As SourceToSupply(Of SourceType, ContainerType) = _other_board
+                _make_open_internal(typedOther, 0)
             End If
         End Sub
 
