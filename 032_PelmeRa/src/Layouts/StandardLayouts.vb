@@ -10,10 +10,10 @@ Namespace Layouts
 Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederOM, New})
     Inherits BasicLayout(Of SourceType)
     Public Overrides Sub _CollapseNoLayout(ByVal index As UInt32)
-        Dim ck As CircuitOM = _circuit(index)
+        Dim collapsedCircuit As CircuitOM = _circuit(index)
         ' Phase is read before MyBase.Collapse runs, so the internal collapse gets the value the
         ' circuit at index had beforehand.
-        Dim ph = ck.Phase
+        Dim ph = collapsedCircuit.Phase
         MyBase.Collapse(index)
         _CollapseInternalNoLayout(index, ph, VDFTypes.FeederSide.One)
     End Sub
