@@ -32,10 +32,10 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, New, Feede
 
 
   Protected Overridable Sub _layout_dependents() Implements LayoutOM._layout_dependents
-   Dim kc As CircuitOM
+   Dim atomCircuit As CircuitOM
    For i As Integer = 0 To Atoms.Length - 1
-    kc = _circuit(i)
-    If kc IsNot Nothing Then _layout_dependents_internal(kc, True)
+    atomCircuit = _circuit(i)
+    If atomCircuit IsNot Nothing Then _layout_dependents_internal(atomCircuit, True)
    Next
   End Sub
 
