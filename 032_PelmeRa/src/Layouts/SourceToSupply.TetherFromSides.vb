@@ -60,7 +60,7 @@ Namespace Layouts
 
             Dim _reg As Object
 
-            Dim xa As Double
+            Dim weightX As Double
             Dim _number_of_ways As UInteger
             Dim _same_orientation_function As Func(Of gPoint, gPoint, Integer)
             Dim _main_node As gPoint, _current_node As gPoint, _len As Double
@@ -89,11 +89,11 @@ Namespace Layouts
 
             _check_undo()
 
-            Dim xb As Double
-            ' xa and xb are _r's projections of 1 onto X and Y. Below they act as weights, so
+            Dim weightY As Double
+            ' weightX and weightY are _r's projections of 1 onto X and Y. Below they act as weights, so
             ' lengths count only the axis the layout runs along.
-            xa = _r.ProjectX(1D)
-            xb = _r.ProjectY(1D)
+            weightX = _r.ProjectX(1D)
+            weightY = _r.ProjectY(1D)
 
             _number_of_ways = feeder._number_of_ways(side)
             ' who._ways is rebuilt with one slot per way, but only slot idx is filled here.
@@ -105,25 +105,25 @@ Namespace Layouts
                 Exit Sub
             End If
 
-            Dim _NN2 As UInteger
+            Dim _phase_conductors As UInteger
 
             ' One conductor for a single phase, three for RST. The way covers connections idx to
-            ' idx + _NN2 - 1.
+            ' idx + _phase_conductors - 1.
             Select Case Phase
                 Case Phase.R, Phase.S, Phase.T
-                    _NN2 = 1
+                    _phase_conductors = 1
                 Case Phase.RST
-                    _NN2 = 3
+                    _phase_conductors = 3
             End Select
 
-            who._ways(idx) = New gPoint(_NN2 - 1) {}
-            For k1 As Integer = 0 To _NN2 - 1
+            who._ways(idx) = New gPoint(_phase_conductors - 1) {}
+            For k1 As Integer = 0 To _phase_conductors - 1
                 who._ways(idx)(k1) = who._connections(idx + k1)
             Next
 
-            ' The sign of xa + xb picks whether conductors are compared by x or by y when
+            ' The sign of weightX + weightY picks whether conductors are compared by x or by y when
             ' searching for the main node.
-            If xa + xb < 0 Then
+            If weightX + weightY < 0 Then
                 _same_orientation_function = AddressOf compare_right_down
             Else
                 _same_orientation_function = AddressOf compare_top_left
@@ -144,9 +144,9 @@ Namespace Layouts
                 feeder._remove_conductor_extensions(idx + j, side)
                 _current_node = who._ways(idx)(j)
                 ' Each extension runs from its conductor to the main node along the layout axis,
-                ' plus 0.15. With xa = 0 and xb = 1, a conductor at y = 2 and a main node at y = 4
+                ' plus 0.15. With weightX = 0 and weightY = 1, a conductor at y = 2 and a main node at y = 4
                 ' give |0| + |1 * (2 - 4)| + 0.15 = 2.15. The main node's own conductor gets 0.15.
-                _len = Math.Abs(xa * (_current_node.x - _main_node.x)) + Math.Abs(xb * (_current_node.y - _main_node.y))
+                _len = Math.Abs(weightX * (_current_node.x - _main_node.x)) + Math.Abs(weightY * (_current_node.y - _main_node.y))
                 _len += 0.15
                 _new_cable = New ConductorExtension(_len)
 
@@ -181,9 +181,9 @@ Namespace Layouts
             ' The previous bridge is removed before the new one is installed at way idx.
             feeder._remove_bridge(idx, side)
             ' The bridge sits 0.15 past the main node, the same margin added to every extension,
-            ' so it lands at their ends. Its length is the spread across the other axis: with xa =
+            ' so it lands at their ends. Its length is the spread across the other axis: with weightX =
             ' 0 and conductors at x = 1, 2, 3, it is centred at x = 2 with length |1 - 3| = 2.
-            If xa = 0 Then
+            If weightX = 0 Then
                 feeder._external_device_connection(idx, New gPoint(_node.x, _main_node.y + _r.ProjectY(0.15D)), side)
                 _len = Math.Abs(_direction.x)
             Else
