@@ -124,8 +124,8 @@ Partial Public Class Algo
                 _cll.Displacement(_cond:=False) = disp
                 ' Any difference between the stored and the requested position is carried into the
                 ' offsets of later circuits.
-                Dim xxc = _cll(hspot:=False) - final_center
-                _ds += New gPoint(xxc.x * Secondary.ProjectionFactorX, xxc.y * Secondary.ProjectionFactorY) + ds_enum.Current
+                Dim position_drift = _cll(hspot:=False) - final_center
+                _ds += New gPoint(position_drift.x * Secondary.ProjectionFactorX, position_drift.y * Secondary.ProjectionFactorY) + ds_enum.Current
                 _ds += padded
                 os_enum.MoveNext()
                 ds_enum.MoveNext()
