@@ -62,15 +62,15 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederO
             Else
                 pmm = Function(p1 As gPoint, p2 As gPoint) If(Math.Abs(_x_orientation) * (p1.x - p2.x) + Math.Abs(_y_orientation) * (p1.y - p2.y) > 0, 1, 0)
             End If
-            ' CPMM starts at the first listed offset because lower slots can be unset (L23 leaves
+            ' outerEnd starts at the first listed offset because lower slots can be unset (L23 leaves
             ' slot 0 empty). After the loop it holds the outermost conductor end.
-            Dim CPMM As gPoint = who._ways(_index)(_suitable_phases(0))
+            Dim outerEnd As gPoint = who._ways(_index)(_suitable_phases(0))
             For Each ph In _suitable_phases
-                If pmm(who._ways(_index)(ph), CPMM) = 1 Then
-                    CPMM = who._ways(_index)(ph)
+                If pmm(who._ways(_index)(ph), outerEnd) = 1 Then
+                    outerEnd = who._ways(_index)(ph)
                 End If
             Next
-            ' Each extension runs from its conductor to 0.15 past CPMM, so all phases end on one
+            ' Each extension runs from its conductor to 0.15 past outerEnd, so all phases end on one
             ' line. With orientation (0,1) and ends at y = 2.0, 2.4 and 2.1, the lengths are 0.55,
             ' 0.15 and 0.45, and all reach y = 2.55.
             For Each ph In _suitable_phases
@@ -78,11 +78,11 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederO
                 ' than stack them.
                 feeder._remove_conductor_extensions(_index + ph, side)
                 Dim Cr = who._ways(_index)(ph)
-                Dim ext As Double = Math.Abs(_x_orientation * (Cr.x - CPMM.x)) + Math.Abs(_y_orientation * (Cr.y - CPMM.y))
-                ' A conductor that sits in line with CPMM along the drawing axis (cross-axis
+                Dim ext As Double = Math.Abs(_x_orientation * (Cr.x - outerEnd.x)) + Math.Abs(_y_orientation * (Cr.y - outerEnd.y))
+                ' A conductor that sits in line with outerEnd along the drawing axis (cross-axis
                 ' offset under 1e-6) gets no length of its own, only the 0.15 margin, so it does
                 ' not draw over the outer conductor.
-                If Cr IsNot CPMM AndAlso Math.Abs(_y_orientation * (Cr.x - CPMM.x)) + Math.Abs(_x_orientation * (Cr.y - CPMM.y)) < 0.000001 Then
+                If Cr IsNot outerEnd AndAlso Math.Abs(_y_orientation * (Cr.x - outerEnd.x)) + Math.Abs(_x_orientation * (Cr.y - outerEnd.y)) < 0.000001 Then
                     ext = 0
                 End If
                 ext += 0.15
@@ -111,15 +111,15 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederO
             feeder._remove_bridge(_index, side)
 
             ' With no x component the layout is vertical. The device then connects at the
-            ' conductors' midpoint x, 0.15 beyond CPMM, which is where the extensions end.
+            ' conductors' midpoint x, 0.15 beyond outerEnd, which is where the extensions end.
             ' Otherwise the same rule applies with the axes swapped.
             If _x_orientation = 0 Then
                 feeder._external_device_connection(_index, _
-                                               New gPoint(_midp.x, CPMM.y + _r.ProjectY(0.15D)), side)
+                                               New gPoint(_midp.x, outerEnd.y + _r.ProjectY(0.15D)), side)
                 _cardinal_point_X = Math.Abs(_cardinal_point.x)
             Else
                 feeder._external_device_connection(_index, _
-                                               New gPoint(CPMM.x + _r.ProjectX(0.15D), _midp.y, 0), side)
+                                               New gPoint(outerEnd.x + _r.ProjectX(0.15D), _midp.y, 0), side)
                 _cardinal_point_X = Math.Abs(_cardinal_point.y)
             End If
             ' The width is clamped to at least 1e-6, so a single conductor (zero span) never
