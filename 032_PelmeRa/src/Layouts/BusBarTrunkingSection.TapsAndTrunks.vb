@@ -315,27 +315,26 @@ Namespace Layouts
             ' covers devices, the three circuit containers, tree node order, orientation,
             ' connections and labels. The steps are ordered so every read takes place before the
             ' matching write.
-            Dim dbx As CircuitOM = _circuit(0)
-            Dim dbl As CircuitOM = _circuit(HalfLength())
-            Dim zx As element = Nothing
-            Dim ndx As element = Nothing
-            If dbx IsNot Nothing Then
-                zx = CType(dbx.TreeNode, element)
+            Dim tap_sec_one As CircuitOM = _circuit(0)
+            Dim tap_sec_two As CircuitOM = _circuit(HalfLength())
+            Dim node_sec_one As element = Nothing
+            Dim node_sec_two As element = Nothing
+            If tap_sec_one IsNot Nothing Then
+                node_sec_one = CType(tap_sec_one.TreeNode, element)
             End If
-            If dbl IsNot Nothing Then
-                ndx = CType(dbl.TreeNode, element)
+            If tap_sec_two IsNot Nothing Then
+                node_sec_two = CType(tap_sec_two.TreeNode, element)
             End If
             Dim _idx1 As Object = Nothing
             Dim _idx2 As Object = Nothing
             Dim _db_tag As db = CType(TreeNode, db)
             Dim _iop As LayoutOM = Me
-            Dim _sb1 As SwitchBoardOM = TryCast(dbx, SwitchBoardOM)
             Dim _half As Integer = HalfLength()
             Dim _ct As Integer = 0
-            Select Case zx IsNot Nothing AndAlso ndx IsNot Nothing
+            Select Case node_sec_one IsNot Nothing AndAlso node_sec_two IsNot Nothing
                 Case True
-                    _idx1 = CType(zx, System.Windows.Forms.TreeNode).Index
-                    _idx2 = CType(ndx, System.Windows.Forms.TreeNode).Index
+                    _idx1 = CType(node_sec_one, System.Windows.Forms.TreeNode).Index
+                    _idx2 = CType(node_sec_two, System.Windows.Forms.TreeNode).Index
             End Select
             ' Shallow snapshots and the internal clone are taken before anything moves. Both
             ' transfer directions and both device-copy loops read from these snapshots. Without
@@ -348,32 +347,32 @@ Namespace Layouts
 
             ' Internal indexes and sides are captured before the swap. Later they tell each tap
             ' where its new slot's devices and connections start.
-            Dim idx1x As UInteger = _iop._internal_index(_ct)
-            Dim idx2y As UInteger = _iop._internal_index(_half)
-            Dim s1x As FeederSide = _iop._side(_ct)
-            Dim s2x As FeederSide = _iop._side(_half)
+            Dim internal_sec_one As UInteger = _iop._internal_index(_ct)
+            Dim internal_sec_two As UInteger = _iop._internal_index(_half)
+            Dim side_sec_one As FeederSide = _iop._side(_ct)
+            Dim side_sec_two As FeederSide = _iop._side(_half)
 
-            Dim sb_sec_one As SwitchBoardOM = TryCast(dbx, SwitchBoardOM)
-            Dim sb_sec_two As SwitchBoardOM = TryCast(dbl, SwitchBoardOM)
+            Dim sb_sec_one As SwitchBoardOM = TryCast(tap_sec_one, SwitchBoardOM)
+            Dim sb_sec_two As SwitchBoardOM = TryCast(tap_sec_two, SwitchBoardOM)
             Dim sb_switchboard_device_side As FeederSide = _iop._side(_ct)
-            Dim tpdx As Integer = _number()
+            Dim positions_per_slot As Integer = _number()
             ' Devices are exchanged only if at least one tap exists, for each of the _number()
             ' consecutive positions of each slot. An empty section therefore takes no undo step
             ' here.
-            If dbx IsNot Nothing Or dbl IsNot Nothing Then
+            If tap_sec_one IsNot Nothing Or tap_sec_two IsNot Nothing Then
                 _iop._check_undo()
-                For D1 As Integer = 0 To tpdx - 1
-                    _iop.Internal._copy_devices_at(_internal_clone, idx1x + D1, idx2y + D1,
-                        s1x, s2x, True, False)
+                For D1 As Integer = 0 To positions_per_slot - 1
+                    _iop.Internal._copy_devices_at(_internal_clone, internal_sec_one + D1, internal_sec_two + D1,
+                        side_sec_one, side_sec_two, True, False)
                 Next
-                For D2 As Integer = 0 To tpdx - 1
-                    _iop.Internal._copy_devices_at(_internal_clone, idx2y + D2, idx1x + D2,
-                        s2x, s1x, True, False)
+                For D2 As Integer = 0 To positions_per_slot - 1
+                    _iop.Internal._copy_devices_at(_internal_clone, internal_sec_two + D2, internal_sec_one + D2,
+                        side_sec_two, side_sec_one, True, False)
                 Next
             End If
 
-            Dim layout_sec_one As LayoutOM = TryCast(dbx, LayoutOM)
-            Dim layout_sec_two As LayoutOM = TryCast(dbl, LayoutOM)
+            Dim layout_sec_one As LayoutOM = TryCast(tap_sec_one, LayoutOM)
+            Dim layout_sec_two As LayoutOM = TryCast(tap_sec_two, LayoutOM)
             ' Groups below are removed before the containers change, and re-added only after
             ' coordinates and switchboard indexes are reset.
             _iop._remove_group_all_below()
@@ -403,15 +402,15 @@ Namespace Layouts
             ' Inserting at the lower index first keeps the higher index valid. Example: taps at
             ' children 0 and 1 put the former side-two node at 0 and the former side-one node at
             ' 1.
-            If zx IsNot Nothing AndAlso ndx IsNot Nothing Then
-                CType(zx, TreeNode).RemoveWithCircuit()
-                CType(ndx, TreeNode).RemoveWithCircuit()
+            If node_sec_one IsNot Nothing AndAlso node_sec_two IsNot Nothing Then
+                CType(node_sec_one, TreeNode).RemoveWithCircuit()
+                CType(node_sec_two, TreeNode).RemoveWithCircuit()
                 If _idx1 < _idx2 Then
-                    CType(_db_tag, TreeNode).Nodes.InsertWithCircuit(CInt(_idx1), CType(ndx, TreeNode))
-                    CType(_db_tag, TreeNode).Nodes.InsertWithCircuit(CInt(_idx2), CType(zx, TreeNode))
+                    CType(_db_tag, TreeNode).Nodes.InsertWithCircuit(CInt(_idx1), CType(node_sec_two, TreeNode))
+                    CType(_db_tag, TreeNode).Nodes.InsertWithCircuit(CInt(_idx2), CType(node_sec_one, TreeNode))
                 Else
-                    CType(_db_tag, TreeNode).Nodes.InsertWithCircuit(CInt(_idx2), CType(zx, TreeNode))
-                    CType(_db_tag, TreeNode).Nodes.InsertWithCircuit(CInt(_idx1), CType(ndx, TreeNode))
+                    CType(_db_tag, TreeNode).Nodes.InsertWithCircuit(CInt(_idx2), CType(node_sec_one, TreeNode))
+                    CType(_db_tag, TreeNode).Nodes.InsertWithCircuit(CInt(_idx1), CType(node_sec_two, TreeNode))
 
                 End If
             End If
@@ -419,58 +418,58 @@ Namespace Layouts
             _iop._reset_switchboards_indexes()
             _iop._add_group_coord_below()
             _iop._add_group_all_below()
-            Dim dd As FeederSide = _iop._side(_ct)
-            Dim dd1 As FeederSide = _iop._side(_half)
+            Dim new_side_one As FeederSide = _iop._side(_ct)
+            Dim new_side_two As FeederSide = _iop._side(_half)
             ' Reorientation happens only when the two slots face different sides. Switchboards and
             ' spared circuits are excluded. Manual mode and retained orientation are cleared first
             ' so the reorientation is not ignored. Each tap is reoriented toward its new slot.
-            If dd <> dd1 Then
-                If dbx IsNot Nothing Then
-                    If Not _condition_to_spare_orientation(_spare_pages, dbx, CType(_iop, CircuitOM)) Then
-                        If Not TypeOf dbx Is SwitchBoardOM Then
-                            dbx.IsManualMode = False
-                            dbx.RetainOrientation = False
-                            _iop._ReorientateDependent(dbx, _half)
+            If new_side_one <> new_side_two Then
+                If tap_sec_one IsNot Nothing Then
+                    If Not _condition_to_spare_orientation(_spare_pages, tap_sec_one, CType(_iop, CircuitOM)) Then
+                        If Not TypeOf tap_sec_one Is SwitchBoardOM Then
+                            tap_sec_one.IsManualMode = False
+                            tap_sec_one.RetainOrientation = False
+                            _iop._ReorientateDependent(tap_sec_one, _half)
                         End If
                     End If
                 End If
-                If dbl IsNot Nothing Then
-                    If Not _condition_to_spare_orientation(_spare_pages, dbl, CType(_iop, CircuitOM)) Then
-                        If Not TypeOf dbl Is SwitchBoardOM Then
-                            dbl.RetainOrientation = False
-                            dbl.IsManualMode = False
-                            _iop._ReorientateDependent(dbl, _ct)
+                If tap_sec_two IsNot Nothing Then
+                    If Not _condition_to_spare_orientation(_spare_pages, tap_sec_two, CType(_iop, CircuitOM)) Then
+                        If Not TypeOf tap_sec_two Is SwitchBoardOM Then
+                            tap_sec_two.RetainOrientation = False
+                            tap_sec_two.IsManualMode = False
+                            _iop._ReorientateDependent(tap_sec_two, _ct)
                         End If
                     End If
                 End If
             End If
             ' Each tap gets its connections reset at the internal index and side of the slot it
             ' moved into, using its own phase.
-            If dbx IsNot Nothing Then
-                _iop._reset_all_connections_from_phase(idx2y, dbx.Phase, s2x)
+            If tap_sec_one IsNot Nothing Then
+                _iop._reset_all_connections_from_phase(internal_sec_two, tap_sec_one.Phase, side_sec_two)
             End If
-            If dbl IsNot Nothing Then
-                _iop._reset_all_connections_from_phase(idx1x, dbl.Phase, s1x)
+            If tap_sec_two IsNot Nothing Then
+                _iop._reset_all_connections_from_phase(internal_sec_one, tap_sec_two.Phase, side_sec_one)
             End If
             ' Layout runs once after all data is swapped. Manual-mode taps are not positioned by
             ' it, so they redraw their own conductors afterwards. Labels are rebuilt after layout
             ' so they follow the new positions.
             _iop._RunLayout()
-            If dbx IsNot Nothing Then
-                If dbx.IsManualMode Then
-                    dbx.RaiseDrawConductor()
+            If tap_sec_one IsNot Nothing Then
+                If tap_sec_one.IsManualMode Then
+                    tap_sec_one.RaiseDrawConductor()
                 End If
             End If
-            If dbl IsNot Nothing Then
-                If dbl.IsManualMode Then
-                    dbl.RaiseDrawConductor()
+            If tap_sec_two IsNot Nothing Then
+                If tap_sec_two.IsManualMode Then
+                    tap_sec_two.RaiseDrawConductor()
                 End If
             End If
             If layout_sec_one IsNot Nothing Then
-                dbx._recreate_db_labels()
+                tap_sec_one._recreate_db_labels()
             End If
             If layout_sec_two IsNot Nothing Then
-                dbl._recreate_db_labels()
+                tap_sec_two._recreate_db_labels()
             End If
             _obtain_root_container()._schematics_control._main.FixDbColors(_db_tag)
         End Sub
