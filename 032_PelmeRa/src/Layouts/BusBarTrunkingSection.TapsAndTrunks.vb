@@ -616,7 +616,7 @@ Namespace Layouts
 
         Protected Sub _handle_regrow_post_op_for_tap_offs(_side As FeederSide)
             _check_undo()
-            Dim UT As UInteger = 0
+            Dim _first_index As UInteger = 0
             Dim ctx As CircuitOM
             Dim _idx As UInteger = 0
             Select Case _side
@@ -634,13 +634,13 @@ Namespace Layouts
                 Case False
                     Select Case ctx IsNot Nothing
                         Case True
-                            _reset_all_connections_from_phase(UT, ctx.Phase, _side)
+                            _reset_all_connections_from_phase(_first_index, ctx.Phase, _side)
                         Case Else
                             Select Case switchboard IsNot Nothing
                                 Case True
-                                    _reset_all_connections_from_phase(UT, switchboard.Phase, _side)
+                                    _reset_all_connections_from_phase(_first_index, switchboard.Phase, _side)
                                 Case Else
-                                    _reset_all_connections_without_phase(UT, _side)
+                                    _reset_all_connections_without_phase(_first_index, _side)
                             End Select
                     End Select
             End Select
@@ -724,11 +724,11 @@ Namespace Layouts
         ''' orientation. Position and displacement get the same offset.
         ''' </summary>
         Overridable Sub _place_trunk(_trunk As BusBarTrunkingSectionOM) Implements TrunkingLayout._place_trunk
-            Dim M As CircuitOM = CType(_trunk, CircuitOM)
+            Dim trunkCircuit As CircuitOM = CType(_trunk, CircuitOM)
             Dim _bx As Box = Internal._insert_box
-            Dim offset As gPoint = TrunkingHelpers._get_offset_for_placement(_bx, M.Internal, TrunkOrientation, _trunk.TrunkOrientation)
-            M(False) += offset
-            M.Displacement(False) = offset
+            Dim offset As gPoint = TrunkingHelpers._get_offset_for_placement(_bx, trunkCircuit.Internal, TrunkOrientation, _trunk.TrunkOrientation)
+            trunkCircuit(False) += offset
+            trunkCircuit.Displacement(False) = offset
         End Sub
 
         ''' <summary>
