@@ -38,12 +38,12 @@ Namespace Layouts
         ''' combined list is not sorted as a whole.
         ''' </summary>
         Public Function _obtain_managed_pairs_from_right(ByVal _manager As LayoutOM, Optional ByVal _unmanaged As Boolean = False) As List(Of Algo.Triplet) Implements SwitchBoardOM._obtain_managed_pairs_from_right
-            Dim I As List(Of Algo.Triplet)
+            Dim rightPairs As List(Of Algo.Triplet)
             Dim _right As SwitchBoardOM
-            I = _obtain_managed_pairs_internal(_manager, _unmanaged)
+            rightPairs = _obtain_managed_pairs_internal(_manager, _unmanaged)
             _right = _get_active_next()
-            If Not _right Is Nothing Then I.AddRange(_right._obtain_managed_pairs_from_right(_manager, _unmanaged))
-            Return I
+            If Not _right Is Nothing Then rightPairs.AddRange(_right._obtain_managed_pairs_from_right(_manager, _unmanaged))
+            Return rightPairs
         End Function
 
         ''' <summary>
