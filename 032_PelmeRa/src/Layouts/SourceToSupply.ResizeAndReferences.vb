@@ -206,75 +206,75 @@ Namespace Layouts
         End Sub
         Protected Sub _handle_coupled_incomer_isolator(Optional _incomer_description_isolator As String = Nothing) Implements Primitives.SwitchBoardOM._handle_coupled_incomer_isolator
             _check_undo()
-            Dim img As DistributionBoard = Me.TreeNode
+            Dim board_node As DistributionBoard = Me.TreeNode
             Dim rmdelegate As _device_removal_delegate
-            Dim ssb As Primitives.SwitchBoardOM = Me._get_active_next
-            Dim psb As Primitives.SwitchBoardOM = Me._get_active_previous
-            Dim di As Action(Of VDFTypes.Device)
-            Dim dix As Action(Of VDFTypes.Device, UInteger)
+            Dim coupled_next As Primitives.SwitchBoardOM = Me._get_active_next
+            Dim coupled_previous As Primitives.SwitchBoardOM = Me._get_active_previous
+            Dim install_default As Action(Of VDFTypes.Device)
+            Dim install_at As Action(Of VDFTypes.Device, UInteger)
             ' Only a board whose active supply is the next or previous switchboard gets an incomer
             ' isolator. Next is tested first. In every other case nothing is removed or placed.
-            If _next_switchboard._Val IsNot Nothing AndAlso Me.ActiveSupply Is ssb Then
+            If _next_switchboard._Val IsNot Nothing AndAlso Me.ActiveSupply Is coupled_next Then
                 rmdelegate = AddressOf RemoveNextIsolatorIncomer
-                di = Sub(d) Me.Internal._install_coupled_incomer_isolator_next(Of VDFTypes.Isolator)(d)
-                dix = Sub(d, p) Me.Internal._install_coupled_device_next_at(Of VDFTypes.Isolator)(d, p)
-            ElseIf _previous_switchboard._Val IsNot Nothing AndAlso Me.ActiveSupply Is psb Then
+                install_default = Sub(d) Me.Internal._install_coupled_incomer_isolator_next(Of VDFTypes.Isolator)(d)
+                install_at = Sub(d, p) Me.Internal._install_coupled_device_next_at(Of VDFTypes.Isolator)(d, p)
+            ElseIf _previous_switchboard._Val IsNot Nothing AndAlso Me.ActiveSupply Is coupled_previous Then
                 rmdelegate = AddressOf RemovePreviousIsolatorIncomer
-                di = Sub(d) Me.Internal._install_coupled_incomer_isolator_previous(Of VDFTypes.Isolator)(d)
-                dix = Sub(d, p) Me.Internal._install_coupled_device_previous_at(Of VDFTypes.Isolator)(d, p)
+                install_default = Sub(d) Me.Internal._install_coupled_incomer_isolator_previous(Of VDFTypes.Isolator)(d)
+                install_at = Sub(d, p) Me.Internal._install_coupled_device_previous_at(Of VDFTypes.Isolator)(d, p)
             Else
                 Exit Sub
             End If
-            Dim ldx As Object
+            Dim removed_slot As Object
             Dim _lp As VDFTypes.LabelProperties
-            ' The existing device is removed first, which fills ldx and _lp with its position and
+            ' The existing device is removed first, which fills removed_slot and _lp with its position and
             ' label properties. The replacement then lands in the same place with the same labels.
-            rmdelegate(ldx, _lp)
+            rmdelegate(removed_slot, _lp)
             ' An explicit description forces placement even when the board's isolating-switch flag
-            ' is off. The Else branch calls the removal delegate again with the same ldx and _lp.
-            If img.use_isolating_switch OrElse Not _incomer_description_isolator Is Nothing Then
+            ' is off. The Else branch calls the removal delegate again with the same removed_slot and _lp.
+            If board_node.use_isolating_switch OrElse Not _incomer_description_isolator Is Nothing Then
                 Dim ds As String = DefaultSymbols.GetDefaultSymbolName(CStr(100000011))
                 Dim _description As String
                 If _incomer_description_isolator IsNot Nothing Then
                     _description = _incomer_description_isolator.Clone()
-                Else _description = img.IncomerDescriptionIsolator().Clone()
+                Else _description = board_node.IncomerDescriptionIsolator().Clone()
                 End If
 
                 Dim d As VDFTypes.Isolator = New VDFTypes.IncomerIsolator(ds, _description)
-                CType(img, ElectricalOMCommon.element)._tmp_device_symbol_for_propery = d
+                CType(board_node, ElectricalOMCommon.element)._tmp_device_symbol_for_propery = d
                 d._apply_properties_label_one(_lp)
                 ' When the removal reported no position, the default coupled install is used.
-                If ldx Is Nothing Then
-                    di(d)
-                Else Dim ip As UInteger = ldx : dix(d, ip)
+                If removed_slot Is Nothing Then
+                    install_default(d)
+                Else Dim ip As UInteger = removed_slot : install_at(d, ip)
                 End If
-            Else rmdelegate(ldx, _lp)
+            Else rmdelegate(removed_slot, _lp)
             End If
             Me._have_placement()
         End Sub
         Protected Sub _handle_coupled_incomer_sc(node As DistributionBoard, _device_type_in As String, _description_sc As String, _coupled_side As CoupledSide, incomer As Boolean) Implements Primitives.SwitchBoardOM._handle_coupled_sc
             _check_undo()
-            Dim ssb As Primitives.SwitchBoardOM = Me._get_active_next
-            Dim psb As Primitives.SwitchBoardOM = Me._get_active_previous
+            Dim coupled_next As Primitives.SwitchBoardOM = Me._get_active_next
+            Dim coupled_previous As Primitives.SwitchBoardOM = Me._get_active_previous
             Dim rmdelegate As _device_removal_delegate
-            Dim di As Action(Of VDFTypes.Device)
-            Dim dix As Action(Of VDFTypes.Device, UInteger)
+            Dim install_default As Action(Of VDFTypes.Device)
+            Dim install_at As Action(Of VDFTypes.Device, UInteger)
             ' The side comes from _coupled_side alone. Any other value exits before anything is
             ' removed.
             If _coupled_side = CoupledSide.After Then
                 rmdelegate = AddressOf RemoveNextCpdIncomer
-                di = Sub(d) Me.Internal._install_coupled_incomer_sc_next(Of VDFTypes.CPD)(d)
-                dix = Sub(d, p) Me.Internal._install_coupled_device_next_at(Of VDFTypes.CPD)(d, p)
+                install_default = Sub(d) Me.Internal._install_coupled_incomer_sc_next(Of VDFTypes.CPD)(d)
+                install_at = Sub(d, p) Me.Internal._install_coupled_device_next_at(Of VDFTypes.CPD)(d, p)
             ElseIf _coupled_side = CoupledSide.Before Then
                 rmdelegate = AddressOf RemoveCoupledIncomerScPrevious
-                di = Sub(d) Me.Internal._install_coupled_incomer_sc_previous(Of VDFTypes.CPD)(d)
-                dix = Sub(d, p) Me.Internal._install_coupled_device_previous_at(Of VDFTypes.CPD)(d, p)
+                install_default = Sub(d) Me.Internal._install_coupled_incomer_sc_previous(Of VDFTypes.CPD)(d)
+                install_at = Sub(d, p) Me.Internal._install_coupled_device_previous_at(Of VDFTypes.CPD)(d, p)
             Else
                 Exit Sub
             End If
-            Dim ldx As Object
+            Dim removed_slot As Object
             Dim _lp As VDFTypes.LabelProperties
-            rmdelegate(ldx, _lp)
+            rmdelegate(removed_slot, _lp)
 
             ' AndAlso binds tighter than OrElse, so this reads (useIncomerSC and incomer) or an
             ' explicit device type. A device type forces placement.
@@ -294,11 +294,11 @@ Namespace Layouts
                 CType(node, ElectricalOMCommon.element)._tmp_device_symbol_for_propery = d
                 d._apply_properties_label_one(_lp)
 
-                If ldx Is Nothing Then
-                    di(d)
-                Else Dim ip As UInteger = ldx : dix(d, ip)
+                If removed_slot Is Nothing Then
+                    install_default(d)
+                Else Dim ip As UInteger = removed_slot : install_at(d, ip)
                 End If
-            Else rmdelegate(ldx, _lp)
+            Else rmdelegate(removed_slot, _lp)
             End If
             Me._have_placement()
         End Sub
