@@ -108,31 +108,31 @@ Namespace Layouts
 		''' </summary>
 		Protected Function _compute_ways_per_level(ByVal _number_of_levels As UInt32, ByRef _ways_per_level As UInt32) As Boolean
 			Dim _number_of_ways As UInt32 = Atoms.Length
-			Dim _dividend As Int64 = _number_of_levels + 1
+			Dim _level_count As Int64 = _number_of_levels + 1
 			' More levels than ways would leave some level with no way at all.
-			If _dividend > Math.Ceiling(_number_of_ways / (1 * _number())) Then
+			If _level_count > Math.Ceiling(_number_of_ways / (1 * _number())) Then
 				Return False
-			ElseIf _dividend = 1 Then
+			ElseIf _level_count = 1 Then
 				_ways_per_level = _number_of_ways / _number()
 				Return True
 			End If
 			Dim _result As UInt32
-			If Helper._number_of_ways_divides_cleanly_across_levels(_number_of_ways, _dividend, _result, _number()) Then
+			If Helper._number_of_ways_divides_cleanly_across_levels(_number_of_ways, _level_count, _result, _number()) Then
 				_ways_per_level = _result
 				Return True
-			ElseIf _dividend = 2 Then
-				Dim _tmp1 As Double = _number_of_ways / _number()
-				If _tmp1 >= 2 Then
-					_result = Math.Ceiling(_tmp1 / _dividend)
+			ElseIf _level_count = 2 Then
+				Dim _module_ways As Double = _number_of_ways / _number()
+				If _module_ways >= 2 Then
+					_result = Math.Ceiling(_module_ways / _level_count)
 					_ways_per_level = _result
 					Return True
 				Else
 					Return False
 				End If
-			ElseIf Helper._number_of_ways_divides_cleanly_across_levels(_number_of_ways, _dividend - 1, _result, _number()) Then
+			ElseIf Helper._number_of_ways_divides_cleanly_across_levels(_number_of_ways, _level_count - 1, _result, _number()) Then
 				Return False
 			End If
-			_ways_per_level = Math.Floor((_number_of_ways / (_dividend - 1)) / _number())
+			_ways_per_level = Math.Floor((_number_of_ways / (_level_count - 1)) / _number())
 			Return True
 		End Function
 
