@@ -130,16 +130,16 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         Dim DoesAreaContainModule As New SourceProjector(Of Integer, Boolean)(AddressOf IsMarked)
         Dim SetModuleUsage As New SourceHandler(Of Integer)(AddressOf MarkIndex)
 
-        Dim dex As Integer = 0
+        Dim listPosition As Integer = 0
 
         'For each circuit, place them taking into account if they are distribution (3 slots) or switchboard (1 slot is needed)
         For Each cr As CircuitOM In circuitNodeList
             Dim circuitIsSwitchboard As Boolean = getOrderPanelType.Invoke(cr).type = element.cnPh3
-            Dim ways As Integer
+            Dim firstSlot As Integer
             ' Slots follow list order. Example: the third circuit with three ways per module
             ' starts at slot 6.
             If to_distribution OrElse small3ph Then
-                ways = dex * ways_per_module
+                firstSlot = listPosition * ways_per_module
             Else
                 'THE NEW LAYOUT WILL BE DISTRIBUTION
 
@@ -152,21 +152,21 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
                         myColor = 2
                     End If
 
-                    ways = myColor
+                    firstSlot = myColor
                     ' A switchboard circuit keeps its phase offset inside a module. Sienna gives
                     ' offset 0, Black gives 1 and any other colour gives 2. It then steps by whole
                     ' modules to the first free slot. Example: Black with slots 1 and 4 taken
                     ' lands on 7.
-                    Do While DoesAreaContainModule.Invoke(ways)
-                        ways += 3
+                    Do While DoesAreaContainModule.Invoke(firstSlot)
+                        firstSlot += 3
                     Loop
                 Else
                     'place wherever
-                    ways = 0
+                    firstSlot = 0
                     ' A non-switchboard circuit needs three consecutive free slots starting on a
                     ' module boundary (0, 3, 6, …).
-                    Do While DoesAreaContainModule.Invoke(ways) OrElse DoesAreaContainModule.Invoke(ways + 1) OrElse DoesAreaContainModule.Invoke(ways + 2)
-                        ways += 3
+                    Do While DoesAreaContainModule.Invoke(firstSlot) OrElse DoesAreaContainModule.Invoke(firstSlot + 1) OrElse DoesAreaContainModule.Invoke(firstSlot + 2)
+                        firstSlot += 3
                     Loop
 
                 End If
@@ -174,17 +174,17 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
             End If
 
             'Setmodules
-            SetModuleUsage.Invoke(ways)
+            SetModuleUsage.Invoke(firstSlot)
 
             ' This must match the slots counted as jumping in the reorder loop and as toAdd in the
             ' move loop. Otherwise the slot indices get out of step.
             If Not circuitIsSwitchboard AndAlso Not small3ph Then
-                SetModuleUsage.Invoke(ways + 1)
-                SetModuleUsage.Invoke(ways + 2)
+                SetModuleUsage.Invoke(firstSlot + 1)
+                SetModuleUsage.Invoke(firstSlot + 2)
             End If
 
-            formerLayoutcircuitsOrderMap(cr) = ways
-            dex += 1
+            formerLayoutcircuitsOrderMap(cr) = firstSlot
+            listPosition += 1
         Next
 
         '' CREATE A NEW LAYOUT WITH ONE MODULE PER ITEM
@@ -251,12 +251,12 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         Next
 
         '' ANJANDURANTEEL LABEL
-        Dim anjandurantees As New Dictionary(Of TreeNode, String)
+        Dim wayPositions As New Dictionary(Of TreeNode, String)
         ' Way labels are read while the child nodes still exist, because the nodes are removed
         ' from the tree below.
         If hasUserFigures Then
             For Each cr As TreeNode In childCircuitNodeList
-                anjandurantees(cr) = CType(cr, element).getWayPosition(True, False)
+                wayPositions(cr) = CType(cr, element).getWayPosition(True, False)
             Next
         End If
 
@@ -280,11 +280,11 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         Dim feeder_height_scale As Double
         Dim feeder_width_scale As Double
         Dim way_height As Double
-        Dim dvccc = TryCast(layout.Internal, CustomFeeder)
-        If Not dvccc Is Nothing Then
-            feeder_height_scale = dvccc.HeightScale
-            feeder_width_scale = dvccc.WidthScale
-            way_height = dvccc._way_height
+        Dim old_custom_figure = TryCast(layout.Internal, CustomFeeder)
+        If Not old_custom_figure Is Nothing Then
+            feeder_height_scale = old_custom_figure.HeightScale
+            feeder_width_scale = old_custom_figure.WidthScale
+            way_height = old_custom_figure._way_height
         End If
 
         '' remove undo
@@ -435,7 +435,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         Distribution.WayWidth = ways_width
         Distribution.FinalCircuitStandardBreadth = final_circuit_breadth
         Dim new_custom_figure = TryCast(Distribution.Internal, CustomFeeder)
-        If Not dvccc Is Nothing AndAlso Not new_custom_figure Is Nothing Then
+        If Not old_custom_figure Is Nothing AndAlso Not new_custom_figure Is Nothing Then
             new_custom_figure.HeightScale = feeder_height_scale
             new_custom_figure.WidthScale = feeder_width_scale
             new_custom_figure._way_height = way_height
@@ -513,7 +513,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         Distribution.Small3ph = small3Ph_m
         Distribution.Untethered = untethered
         Dim f_dist = TryCast(Distribution, LeveledOM)
-        If Not dvccc Is Nothing AndAlso Not f_dist Is Nothing Then
+        If Not old_custom_figure Is Nothing AndAlso Not f_dist Is Nothing Then
 
             For Each fd In f_dist.LowerLevels
                 fd._way_height = way_height
@@ -533,12 +533,12 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         distr.AddFigure()
 
         '' Set is Manual node
-        For Each csrsor In cpointMap.Keys
+        For Each mappedCircuit In cpointMap.Keys
             ' Circuits with an untethered layout keep manual mode. All others are released so
             ' regrow can place them.
-            Dim cirptr = TryCast(csrsor, LayoutOM)
-            If cirptr Is Nothing OrElse Not cirptr.Untethered Then
-                csrsor.IsManualMode = False
+            Dim mappedLayout = TryCast(mappedCircuit, LayoutOM)
+            If mappedLayout Is Nothing OrElse Not mappedLayout.Untethered Then
+                mappedCircuit.IsManualMode = False
             End If
         Next
 
@@ -548,7 +548,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
 
         If hasUserFigures Then
             CType(Distribution.Internal, Object).CustomWays = True
-            For Each j In anjandurantees
+            For Each j In wayPositions
                 Dim index As Integer = Distribution._find_real_index_from_node_index(j.Key, node)
                 Dim cde = CType(Distribution.Internal, CustomFeeder)
                 ' Indices past the last way of the first side belong to side 1. Example: with
