@@ -288,7 +288,7 @@ Namespace Layouts
                     ' Layout stays disabled while the circuit is created and initialized. The
                     ' layout handler is also paused while Modules is set to ways_value * type.
                     ' Both are re-enabled before the initial layout is sent.
-                    Dim guiddddddddd As Guid = Me.DisableLayout
+                    Dim layoutLock As Guid = Me.DisableLayout
                     real_index = Me._find_real_index_from_node_index(node, Me._source.TreeNode)
                     _circuit = Me._create_distribution_circuit_from_node(node)
                     _circuit.TreeNode = node
@@ -297,10 +297,10 @@ Namespace Layouts
                     Me._general_initialization(_circuit, node, real_index)
 
                     layout = _circuit
-                    Dim guidddddddddd_2 As Guid = layout.DisableLayoutHandlerAfter
+                    Dim circuitHandlerLock As Guid = layout.DisableLayoutHandlerAfter
                     CType(_circuit, Primitives.GroupOM).Modules = .ways_value * .type
-                    layout.EnableLayoutHandlerAfter(guidddddddddd_2)
-                    Me.EnableLayout(guiddddddddd)
+                    layout.EnableLayoutHandlerAfter(circuitHandlerLock)
+                    Me.EnableLayout(layoutLock)
                     Me._SendForInitialLayout(_circuit, real_index)
 
 
