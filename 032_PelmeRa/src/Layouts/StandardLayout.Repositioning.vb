@@ -12,7 +12,7 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederO
             _ways_repositioned_bypass(_r, who, feeder, _index, _index_offset, side)
             Return
         End If
-        Dim ______update_bridges As Object
+        Dim _update_bridges As Object
         Dim _x_orientation As Double = _r.ProjectX(1)
         Dim _y_orientation As Double = _r.ProjectY(1)
         Dim rc As UInteger = feeder._number_of_ways(FeederSide.One)
@@ -126,7 +126,7 @@ Partial Public MustInherit Class StandardLayout(Of SourceType As {Class, FeederO
             ' yields a zero-width bridge.
             _cardinal_point_X = Math.Max(_cardinal_point_X, 0.000001)
             Dim install_bridge As Boolean = True
-            If Not ______update_bridges AndAlso TypeOf feeder Is FeederPair AndAlso TypeOf feeder IsNot MultiPowerSource AndAlso TypeOf feeder IsNot PowerSource Then
+            If Not _update_bridges AndAlso TypeOf feeder Is FeederPair AndAlso TypeOf feeder IsNot MultiPowerSource AndAlso TypeOf feeder IsNot PowerSource Then
                 With DirectCast(feeder, FeederPair)
                     If .ref IsNot Nothing AndAlso .ref.Tag IsNot Nothing Then
                         Dim _parent_libtrary As GroupOM = DirectCast(.ref.Tag, GroupOM)
