@@ -86,7 +86,7 @@ Namespace Layouts
             ' A child of type 1 takes one way and any other type takes three. With index 4 and
             ' three ways, slots 4, 5 and 6 of this layout are refilled from slots 0 to 2 of the
             ' junction box.
-            Dim ways = If(c_node.type = 1, 1, 3)
+            Dim ways = If(c_node.type = element.cnPh1, 1, 3)
             Dim node_index = jb_node.Index
             Dim is_manual = circuit.IsManualMode
             Dim is_extension = Helper._is_extension(circuit)
