@@ -15,7 +15,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
             Return 1
         Else
             ' Nothing counts as one slot. Type 1 takes one slot and any other type takes three.
-            Return If(CType(_node, element).type = 1, 1, 3)
+            Return If(CType(_node, element).type = element.cnPh1, 1, 3)
         End If
     End Function
     Private Shared Function _free_slot_node(_node As Object) As Boolean
