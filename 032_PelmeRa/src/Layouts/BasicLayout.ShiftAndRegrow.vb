@@ -80,7 +80,7 @@ Namespace Layouts
                 Dim _ok As Object = _find_node_index_for_shift(_first_free_index, _atoms)
                 Dim _body_moved As Boolean
 
-                _body_moved = _node.type = 3
+                _body_moved = _node.type = element.cnPh3
                 _regrow_required = _require_regrow_for_shift(_first_free_index, _pre_shift_start_free_index, _checked_stop_index, _atoms, _managed_switchboards, _all_switchboards)
                 _shift_circuits(_first_free_index, _pre_shift_start_free_index, _checked_stop_index, _atoms, _managed_switchboards, _all_switchboards, False)
                 _clear_circuit_for_shift(_pre_shift_start_free_index, _atoms, _managed_switchboards, _all_switchboards)
