@@ -188,7 +188,7 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, VDF_PRS.Fe
         Dim _upstream_index = Me._index_of(_upstream_circuit)
         ' A node of type 1 takes one slot. Any other type takes three consecutive slots starting
         ' at the circuit's index, and every slot loop below uses this count n.
-        Dim _number_of_changes As Integer = If(node.type = 1, 1, 3)
+        Dim _number_of_changes As Integer = If(node.type = element.cnPh1, 1, 3)
         Dim _placement_index = node.Index
         Dim _upstream_contained = CBool(_this_root._contains_key(_upstream_circuit)) OrElse (_upstream_layout IsNot Nothing AndAlso _upstream_layout.Untethered)
         '  True if upstream circuit was contained before deletion
