@@ -115,14 +115,14 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
                     _part = Math.Ceiling(_way_s0 - 0.1)
                     ' A three-phase spare takes a whole way, so the count is rounded up to the end
                     ' of the way it lands on.
-                    If _spare.type = 3 Then
+                    If _spare.type = element.cnPh3 Then
                         _way_s0 = _part
                     Else
 
                         If [Phase] = ElectricalOMCommon.Elements.Phase.PhaseSOrT Then
                             If db_node.Index > 0 AndAlso db_node.Parent IsNot Nothing Then
                                 Dim _feeder = CType(db_node.Parent.Nodes(db_node.Index - 1), element)
-                                If _feeder.type = 1 AndAlso
+                                If _feeder.type = element.cnPh1 AndAlso
                                         Electrical2OMeditionFunctions.IncreaseNextWayCheck(_feeder,
                                         db_node, Math.Ceiling(_way_s0 - 0.1)) Then
                                     ' Moves onto the next way with one third used: from 2/3,
@@ -168,7 +168,7 @@ Partial Public Class SourceToSupply(Of SourceType As {Class, FeederOM, New}, Con
                 _way_s0 += CType(circuit.TreeNode, element).type / CType(TreeNode, element).type
                 ' fix custom placement onto next waiting base section
                 If [Phase] = ElectricalOMCommon.Elements.Phase.PhaseSOrT AndAlso
-                                CType(circuit.TreeNode, element).type = 1 AndAlso
+                                CType(circuit.TreeNode, element).type = element.cnPh1 AndAlso
                                 circuit.TreeNode.Index > 0 AndAlso
                                 circuit.TreeNode.Parent IsNot Nothing AndAlso
                                 circuit.TreeNode.Parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.feeder AndAlso
