@@ -261,7 +261,7 @@ Namespace Layouts
                     ' split across them unless Small3ph. The prefix up to the first "." of the
                     ' first part is reused, so "2.L1,L2,L3" gives "2.L1", "2.L2", "2.L3". Any
                     ' other value is copied to all three.
-                    If row.type = 3 Then
+                    If row.type = element.cnPh3 Then
 
                         If actpos.Contains(",") AndAlso actpos.Split(",").Length = 3 AndAlso Not new_layout.Small3ph Then
                             label._customText = actpos.Split(",")(0)
