@@ -69,7 +69,7 @@ Namespace Layouts
 
             ' True only for a phase-to-phase element whose parent is a DistributionBoard that is
             ' not a switchboard, with type 3 or split phase.
-            Return db IsNot Nothing AndAlso Not db.isSwitchboard AndAlso (DirectCast(db, element).type = 3 OrElse db.IsSplitPhase)
+            Return db IsNot Nothing AndAlso Not db.isSwitchboard AndAlso (DirectCast(db, element).type = element.cnPh3 OrElse db.IsSplitPhase)
 
         End Function
 
