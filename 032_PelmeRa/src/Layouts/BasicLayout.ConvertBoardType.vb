@@ -426,9 +426,9 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
         _general_initialization(distr, node, oldIndex)
 
         If container_contains_me Then
-            CType(distr, CircuitOM).Layer(False) = layer
+            distr.Layer(False) = layer
 
-            CType(distr, CircuitOM).DeleteConductors()
+            distr.DeleteConductors()
         End If
 
         '' SET THE NUMBER OF WAYS
@@ -523,8 +523,8 @@ Partial Public MustInherit Class BasicLayout(Of SourceType As {Class, FeederOM, 
 
         ' The new layout is placed where the old one was. It is checked again after layout runs,
         ' because layout can move it.
-        Dim disp = vector_position - CType(distr, CircuitOM)(False)
-        CType(distr, CircuitOM)(False) += disp
+        Dim disp = vector_position - distr(False)
+        distr(False) += disp
         CType(distr, CircuitOM).Displacement(False) = disp
 
         Distribution.EnableLayout(init_layout)
