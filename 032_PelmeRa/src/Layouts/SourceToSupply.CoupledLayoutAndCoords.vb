@@ -343,7 +343,7 @@ Namespace Layouts
                             End If
                         End If
                     Else
-                        CType(_center_sb, SwitchBoardOM)._reset_coords_no_order()
+                        _center_sb._reset_coords_no_order()
                     End If
                 End If
                 _resetting_coords_no_order = False
