@@ -20,15 +20,15 @@ Namespace Layouts
             _check_undo()
 
 
-            Dim lyt As Primitives.LayoutOM
-            Dim ss As Primitives.SwitchboardOM
-            Dim _st As Primitives.SwitchboardOM
+            Dim supply_layout As Primitives.LayoutOM
+            Dim _coupled_previous As Primitives.SwitchboardOM
+            Dim _coupled_next As Primitives.SwitchboardOM
             ' The loop runs over the supplies but indexes _switchboards, so the length guard skips
             ' supplies with no matching board. And evaluates both operands; neither throws here.
             For i As Integer = 0 To _supplies.Length - 1 'add at beginning
-                lyt = _supplies.ActualStore(i)
+                supply_layout = _supplies.ActualStore(i)
 
-                If lyt IsNot Nothing And i < _switchboards.Length Then
+                If supply_layout IsNot Nothing And i < _switchboards.Length Then
                     If _switchboards.Item(i) IsNot Nothing Then
 
 
@@ -40,15 +40,15 @@ Namespace Layouts
 
                 End If
             Next
-            _st = _get_active_next()
-            ss = _get_active_previous()
+            _coupled_next = _get_active_next()
+            _coupled_previous = _get_active_previous()
             If TypeOf TreeNode Is ElectricalOMCommon.db Then
                 ' A coupled device is handled only when the active supply is the next or previous
                 ' board. If it is both, After wins.
-                If ActiveSupply Is _st Then
+                If ActiveSupply Is _coupled_next Then
                     _handle_coupled_incomer_earth(TreeNode, Nothing, Nothing, CoupledSide.After, True)
 
-                ElseIf ActiveSupply Is ss Then
+                ElseIf ActiveSupply Is _coupled_previous Then
                     _handle_coupled_incomer_earth(TreeNode, Nothing, Nothing, CoupledSide.Before, True)
                 End If
             End If
@@ -58,11 +58,11 @@ Namespace Layouts
         End Sub
 
         Protected Sub _install_incomer_isolator_under_supplies()
-            Dim lyt As Primitives.LayoutOM
+            Dim supply_layout As Primitives.LayoutOM
             For i As Integer = 0 To _supplies.Length - 1 'add at beginning
-                lyt = _supplies.ActualStore(i)
+                supply_layout = _supplies.ActualStore(i)
 
-                If lyt IsNot Nothing And i < _switchboards.Length Then
+                If supply_layout IsNot Nothing And i < _switchboards.Length Then
                     If _switchboards.Item(i) IsNot Nothing Then
 
 
@@ -94,13 +94,13 @@ Namespace Layouts
 
         Protected Sub _IncomerSCHandler()
             _check_undo()
-            Dim lyt As Primitives.LayoutOM
-            Dim ss As Primitives.SwitchboardOM
-            Dim _st As Primitives.SwitchboardOM
+            Dim supply_layout As Primitives.LayoutOM
+            Dim _coupled_previous As Primitives.SwitchboardOM
+            Dim _coupled_next As Primitives.SwitchboardOM
             For i As Integer = 0 To _supplies.Length - 1 'add at beginning
-                lyt = _supplies.ActualStore(i)
+                supply_layout = _supplies.ActualStore(i)
 
-                If lyt IsNot Nothing And i < _switchboards.Length Then
+                If supply_layout IsNot Nothing And i < _switchboards.Length Then
                     If _switchboards.Item(i) IsNot Nothing Then
 
 
@@ -111,13 +111,13 @@ Namespace Layouts
                 End If
             Next
             'maybe couple
-            _st = _get_active_next()
-            ss = _get_active_previous()
+            _coupled_next = _get_active_next()
+            _coupled_previous = _get_active_previous()
             If TypeOf TreeNode Is ElectricalOMCommon.db Then
-                If ActiveSupply Is _st Then
+                If ActiveSupply Is _coupled_next Then
                     _handle_coupled_incomer_sc(TreeNode, Nothing, Nothing, CoupledSide.After, True)
 
-                ElseIf ActiveSupply Is ss Then
+                ElseIf ActiveSupply Is _coupled_previous Then
                     _handle_coupled_incomer_sc(TreeNode, Nothing, Nothing, CoupledSide.Before, True)
                 End If
             End If
@@ -132,11 +132,11 @@ Namespace Layouts
         ''' </summary>
         Protected Sub _IncomerConductorHandler()
             _check_undo()
-            Dim lyt As Primitives.LayoutOM
+            Dim supply_layout As Primitives.LayoutOM
             For i As Integer = 0 To _supplies.Length - 1 'add at beginning
-                lyt = _supplies.ActualStore(i)
+                supply_layout = _supplies.ActualStore(i)
 
-                If lyt IsNot Nothing And i < _switchboards.Length Then
+                If supply_layout IsNot Nothing And i < _switchboards.Length Then
                     If _switchboards.Item(i) IsNot Nothing Then
 
 
