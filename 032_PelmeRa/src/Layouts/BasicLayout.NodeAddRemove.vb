@@ -32,13 +32,13 @@ Namespace Layouts
             Dim jb_circuit = TryCast(jb_node.ExtendedTag, SwitchBoardOM)
             If jb_circuit Is Nothing OrElse Me._index_of(jb_circuit) < 0 OrElse Not jb_circuit.ActiveSupply Is Me OrElse jb_circuit.IsCoupled Then Return False
             ' Check if there is only one feeder
-            Dim cx As Integer = 0
+            Dim supply_count As Integer = 0
             For i As Integer = 0 To jb_circuit.Supplies.Length - 1
                 If Not jb_circuit.Supplies(i) Is Nothing Then
-                    cx += 1
+                    supply_count += 1
                 End If
             Next
-            If cx <> 1 Then Return False
+            If supply_count <> 1 Then Return False
             Dim element_node As element = Nothing
             ' A spare child rejects the node, and so does any child after an element child.
             For Each nd As Tree.TreeNode In jb_node.Nodes
@@ -311,13 +311,13 @@ Namespace Layouts
                             c = _create_floating_circuit_from_node(node)
                             Dim t = DirectCast(c, LayoutOM)
                             _join_node_with_circuit_and_apply_phase(c, node)
-                            Dim lid2 = t.DisableRegrow()
+                            Dim child_regrow_id = t.DisableRegrow()
                             Dim upd = t.DisableUpdate()
-                            Dim hid2 = t.DisableLayoutHandlerAfter()
+                            Dim child_handler_id = t.DisableLayoutHandlerAfter()
                             Me._general_initialization(c, node, index)
                             t.EnableUpdate(upd)
-                            t.EnableRegrow(lid2)
-                            t.EnableLayoutHandlerAfter(hid2)
+                            t.EnableRegrow(child_regrow_id)
+                            t.EnableLayoutHandlerAfter(child_handler_id)
                             c._general_label(DirectCast(node, element).getDescriptionForSchematic(False, False))
                             Me.EnableLayout(lid)
                             Me._SendForInitialLayout(c, index)
@@ -374,12 +374,12 @@ Namespace Layouts
                             c = _create_distribution_circuit_from_node(e)
                             Dim ld = DirectCast(c, LayoutOM)
                             _join_node_with_circuit_and_apply_phase(c, node)
-                            Dim lid2 = ld.DisableRegrow()
+                            Dim child_regrow_id = ld.DisableRegrow()
                             Dim upd = ld.DisableUpdate()
                             Dim lah = ld.DisableLayoutHandlerAfter()
                             Me._general_initialization(c, node, index)
                             ld.EnableUpdate(upd)
-                            ld.EnableRegrow(lid2)
+                            ld.EnableRegrow(child_regrow_id)
                             ' This is late-bound through Object. For example, 12 ways of type 3
                             ' gives 36 modules.
                             DirectCast(c, GroupOM).Modules = (node_obj.ways_value * node_obj.type)
