@@ -238,14 +238,14 @@ Namespace Layouts
 
         Public Shared Function _orientation_from_rotation(_rotation As Single, ZDir As Vector) As Relative
 
-            Dim o1 As Relative = _orientation_from_rotation(_rotation)
+            Dim rotationOrientation As Relative = _orientation_from_rotation(_rotation)
 
             ' Only an extrusion of exactly -1 on z flips the side. Any other z value leaves the
             ' rotation result unchanged.
             If ZDir.z = -1 Then
-                Return _mirror(o1)
+                Return _mirror(rotationOrientation)
             Else
-                Return o1
+                Return rotationOrientation
             End If
 
         End Function
