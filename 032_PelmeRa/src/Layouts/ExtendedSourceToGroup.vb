@@ -50,10 +50,10 @@ Namespace Layouts
         ''' slot when _condition_for_extension holds.
         ''' </summary>
         Overridable Function InstallFloadingLoad(extension_kind As String, index As UInt32, _node As Tree.TreeNode) As Object
-            Dim tmp As CircuitOM = Me._prepare_floading_load(extension_kind, index, _node)
-            Call Me._treat_layout_bypass(tmp)
-            Call Me._AddNoLayout(tmp, index)
-            Return tmp
+            Dim floating_load As CircuitOM = Me._prepare_floading_load(extension_kind, index, _node)
+            Call Me._treat_layout_bypass(floating_load)
+            Call Me._AddNoLayout(floating_load, index)
+            Return floating_load
         End Function
         ''' <summary>
         ''' Attaches the extension's drawing at its internal slot, then restores layout and regrow
