@@ -137,8 +137,8 @@ Namespace Layouts
         Protected Sub _remove_supply_from_root_container(ByVal _supply As CircuitOM)
             If TypeOf _supply Is SingleSourceOM Then
                 Dim cn As RootContainer = _obtain_root_container()
-                Dim temp As Object = cn.List
-                Dim ind As Object = temp.IndexOf(_supply)
+                Dim root_list As Object = cn.List
+                Dim ind As Object = root_list.IndexOf(_supply)
                 ' The supply is removed only if the root list holds it.
                 If Not ind = -1 Then
                     cn._RemoveNoLayout(_supply, True)
