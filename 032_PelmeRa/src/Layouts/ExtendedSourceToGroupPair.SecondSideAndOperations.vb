@@ -763,8 +763,8 @@ Namespace Layouts
                 ' Ways are counted in pairs, rounded up to cover the first free position. For
                 ' example, a first free index of 7 with a divisor of 3 gives (Floor(7 / 3) + 1) *
                 ' 2 = 6.
-                Dim _tmpb As Double = Math.Floor(_min_m / _n) + 1
-                newWaysValue = _tmpb * 2
+                Dim _way_pairs As Double = Math.Floor(_min_m / _n) + 1
+                newWaysValue = _way_pairs * 2
 
             Else
 
