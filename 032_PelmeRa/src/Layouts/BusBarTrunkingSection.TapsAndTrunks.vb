@@ -418,12 +418,12 @@ Namespace Layouts
             _iop._reset_switchboards_indexes()
             _iop._add_group_coord_below()
             _iop._add_group_all_below()
-            Dim new_side_one As FeederSide = _iop._side(_ct)
-            Dim new_side_two As FeederSide = _iop._side(_half)
+            Dim slot_side_one As FeederSide = _iop._side(_ct)
+            Dim slot_side_two As FeederSide = _iop._side(_half)
             ' Reorientation happens only when the two slots face different sides. Switchboards and
             ' spared circuits are excluded. Manual mode and retained orientation are cleared first
             ' so the reorientation is not ignored. Each tap is reoriented toward its new slot.
-            If new_side_one <> new_side_two Then
+            If slot_side_one <> slot_side_two Then
                 If tap_sec_one IsNot Nothing Then
                     If Not _condition_to_spare_orientation(_spare_pages, tap_sec_one, CType(_iop, CircuitOM)) Then
                         If Not TypeOf tap_sec_one Is SwitchBoardOM Then
