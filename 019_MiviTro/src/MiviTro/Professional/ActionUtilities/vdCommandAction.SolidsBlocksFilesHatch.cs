@@ -141,10 +141,10 @@ namespace MiviTro.Professional.ActionUtilities
                 return false;
             }
             gPoint point1;
-            double num1 = 0;
-            double num2 = 0;
-            double num3 = 0;
-            int num4 = 0;
+            double coneBaseRadius = 0;
+            double coneTopRadius = 0;
+            double coneHeight = 0;
+            int segmentCount = 0;
             // Parameters the caller leaves to the user, such as the null passed by ConeEx, are
             // asked for interactively. The others are used as given.
             if (IsObjectUser(CenterPoint)) {
@@ -170,12 +170,12 @@ namespace MiviTro.Professional.ActionUtilities
                 if (code2 != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdCone");
                 }
-                num1 = (double)action1.Value;
+                coneBaseRadius = (double)action1.Value;
             }
             else {
                 // This is an unboxing cast. Only a boxed double works; a boxed int throws
                 // InvalidCastException.
-                num1 = (double)BaseRadius;
+                coneBaseRadius = (double)BaseRadius;
             }
             if (IsObjectUser(TopRadius)) {
                 Prompt("Top Radius:");
@@ -186,28 +186,28 @@ namespace MiviTro.Professional.ActionUtilities
                 if (code3 != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdCone");
                 }
-                num2 = (double)action2.Value;
+                coneTopRadius = (double)action2.Value;
             }
             else {
-                num2 = (double)TopRadius;
+                coneTopRadius = (double)TopRadius;
             }
             if (IsObjectUser(Height)) {
                 Prompt("Height:");
                 // getUserDist returns something other than a double when the user cancels, and
                 // that counts as failure.
-                object obj1 = this.Document.ActionUtility.getUserDist(point1);
+                object userDistance = this.Document.ActionUtility.getUserDist(point1);
                 Prompt(null);
-                if (!(obj1 is double)) {
+                if (!(userDistance is double)) {
                     return this.RaiseErrorAndFail("CmdCone");
                 }
-                num3 = (double)obj1;
+                coneHeight = (double)userDistance;
             }
             else {
-                num3 = (double)Height;
+                coneHeight = (double)Height;
             }
             if (IsObjectUser(NumSegments)) {
                 Prompt("Number Of Segments:");
-                StatusCode code4 = this.Document.ActionUtility.getUserInt(out num4);
+                StatusCode code4 = this.Document.ActionUtility.getUserInt(out segmentCount);
                 Prompt(null);
                 if (code4 != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdCone");
@@ -215,7 +215,7 @@ namespace MiviTro.Professional.ActionUtilities
             }
             else {
                 // This is an unboxing cast, so the value must be a boxed int.
-                num4 = (int)NumSegments;
+                segmentCount = (int)NumSegments;
             }
             vdPolyface face1 = new vdPolyface();
             // Undo recording is off while the cone is built and transformed, so those steps are
@@ -223,7 +223,7 @@ namespace MiviTro.Professional.ActionUtilities
             // in the undo history.
             this.Document.UndoHistory.PushEnable(false);
             face1.SetUnRegisterDocument(this.Document);
-            face1.CreateCone(point1, num1, num2, num3, num4);
+            face1.CreateCone(point1, coneBaseRadius, coneTopRadius, coneHeight, segmentCount);
             face1.setDocumentDefaults();
             // An identity matrix times User2WorldMatrix: the cone is built around a point in user
             // coordinates and then moved into world coordinates.
@@ -255,9 +255,9 @@ namespace MiviTro.Professional.ActionUtilities
                 return false;
             }
             gPoint point1;
-            double num1 = 0;
-            int num2 = 0;
-            int num3 = 0;
+            double sphereRadius = 0;
+            int verticalSegmentCount = 0;
+            int horizontalSegmentCount = 0;
             if (IsObjectUser(Center)) {
                 Prompt("Center Point:");
                 StatusCode code1 = this.Document.ActionUtility.getUserPoint(out point1);
@@ -278,39 +278,39 @@ namespace MiviTro.Professional.ActionUtilities
                 if (code2 != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdSphere");
                 }
-                num1 = (double)action1.Value;
+                sphereRadius = (double)action1.Value;
             }
             else {
-                num1 = (double)Radius;
+                sphereRadius = (double)Radius;
             }
             if (IsObjectUser(longitudinalsegs)) {
                 Prompt("Number Of Vertical Segments:");
-                StatusCode code3 = this.Document.ActionUtility.getUserInt(out num2);
+                StatusCode code3 = this.Document.ActionUtility.getUserInt(out verticalSegmentCount);
                 Prompt(null);
                 if (code3 != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdSphere");
                 }
             }
             else {
-                num2 = (int)longitudinalsegs;
+                verticalSegmentCount = (int)longitudinalsegs;
             }
             if (IsObjectUser(latitudinalsegs)) {
                 Prompt("Number Of Horizontal Segments:");
-                StatusCode code4 = this.Document.ActionUtility.getUserInt(out num3);
+                StatusCode code4 = this.Document.ActionUtility.getUserInt(out horizontalSegmentCount);
                 Prompt(null);
                 if (code4 != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdSphere");
                 }
             }
             else {
-                num3 = (int)latitudinalsegs;
+                horizontalSegmentCount = (int)latitudinalsegs;
             }
             vdPolyface item = new vdPolyface();
             // Undo is suspended while the sphere is built, as in CmdCone, so only the AddItem
             // below is recorded.
             this.Document.UndoHistory.PushEnable(false);
             item.SetUnRegisterDocument(this.Document);
-            item.CreateSphere(point1, num1, num2, num3);
+            item.CreateSphere(point1, sphereRadius, verticalSegmentCount, horizontalSegmentCount);
             item.setDocumentDefaults();
             Matrix matrix1 = new Matrix();
             matrix1.Multiply(this.Document.User2WorldMatrix);
@@ -353,17 +353,17 @@ namespace MiviTro.Professional.ActionUtilities
                 }
                 return false;
             }
-            bool flag1 = false;
+            bool xrefSucceeded = false;
             // Options are compared in invariant upper case, so "a" and "A" both attach. Known
             // options: A attach, R reload, D detach, B bind, U unload.
-            string text1 = CommandOption.ToUpper(CultureInfo.InvariantCulture);
+            string xrefOption = CommandOption.ToUpper(CultureInfo.InvariantCulture);
             // Opens one undo group named XREF. It is closed below after whichever branch ran.
             this.Document.UndoHistory.StoreUndoGroup(true, "XREF");
-            if ((text1 == "A")) {
+            if ((xrefOption == "A")) {
                 // The block takes its name from the file name without folder or extension, e.g.
                 // "C:\\x\\plan.dwg" gives "plan".
-                string text2 = MiviTro.Professional.Utilities.vdGlobals.GetFileNameWithoutExtension(XrefName);
-                vdBlock block1 = this.Document.Blocks.FindName(text2);
+                string xrefBlockName = MiviTro.Professional.Utilities.vdGlobals.GetFileNameWithoutExtension(XrefName);
+                vdBlock block1 = this.Document.Blocks.FindName(xrefBlockName);
                 // An ordinary block with that name blocks the attach. A deleted one is revived and
                 // reused; a live one makes the method throw.
                 if (((null != block1) && !(block1.IsXref))) {
@@ -376,7 +376,7 @@ namespace MiviTro.Professional.ActionUtilities
                     }
                 }
                 if ((null == block1)) {
-                    block1 = this.Document.Blocks.Add(text2);
+                    block1 = this.Document.Blocks.Add(xrefBlockName);
                 }
                 block1.ExternalReferencePath = XrefName;
                 block1.Deleted = false;
@@ -385,29 +385,29 @@ namespace MiviTro.Professional.ActionUtilities
                     // has loaded.
                     block1.Origin = block1.ExternalReference.BasePoint;
                 }
-                object obj1 = "user";
-                object obj2 = "user";
+                object xrefScaleX = "user";
+                object xrefScaleY = "user";
                 // Only the first two scale entries are used. If both are exactly 1, they are
                 // replaced by the unit factor for the reference's InsUnits. For example, a factor
                 // of 0.001 gives x and y scales of 0.001; any other pair is kept as given.
                 if ((Scales is double[])) {
-                    obj1 = ((double[])Scales)[0];
-                    obj2 = ((double[])Scales)[1];
-                    if (((obj1.Equals(1d) && obj2.Equals(1d)) && (null != block1.ExternalReference))) {
-                        double num1 = this.Document.getInsUnitScale(block1.ExternalReference.InsUnits);
-                        obj1 = num1;
-                        obj2 = num1;
+                    xrefScaleX = ((double[])Scales)[0];
+                    xrefScaleY = ((double[])Scales)[1];
+                    if (((xrefScaleX.Equals(1d) && xrefScaleY.Equals(1d)) && (null != block1.ExternalReference))) {
+                        double xrefUnitScale = this.Document.getInsUnitScale(block1.ExternalReference.InsUnits);
+                        xrefScaleX = xrefUnitScale;
+                        xrefScaleY = xrefUnitScale;
                     }
                 }
-                flag1 = this.CmdInsert(block1.Name, InsertionPoint, obj1, obj2, RotationAngle);
+                xrefSucceeded = this.CmdInsert(block1.Name, InsertionPoint, xrefScaleX, xrefScaleY, RotationAngle);
                 if ((ToBack != 0)) {
                     vdInsert objA = null;
-                    if (flag1) {
+                    if (xrefSucceeded) {
                         // The new insert is taken to be the last entity in the layout. If it is
                         // not a vdInsert of this block, the attach counts as failed.
                         objA = this.Document.ActionLayout.Entities.ListPosition.Last() as vdInsert;
                         if (((objA == null) || !ReferenceEquals(objA.Block, block1))) {
-                            flag1 = false;
+                            xrefSucceeded = false;
                         }
                     }
                     if ((objA != null)) {
@@ -417,61 +417,61 @@ namespace MiviTro.Professional.ActionUtilities
                     }
                 }
             }
-            else if ((text1 == "R")) {
+            else if ((xrefOption == "R")) {
                 this.Document.TopMostDocumet.ExternalReferences.ReloadDocument(XrefName);
                 this.Document.ActiveRender.Invalidate(false);
-                flag1 = true;
+                xrefSucceeded = true;
             }
-            else if ((text1 == "D")) {
+            else if ((xrefOption == "D")) {
                 if ((XrefName == "*")) {
                     // For "*", the distinct file names are gathered first. Detaching while
                     // enumerating ExternalReferences would change the collection being iterated.
-                    StringArray arrayList1 = new StringArray();
+                    StringArray detachNames = new StringArray();
                     foreach (vdDocument document1 in this.Document.TopMostDocumet.ExternalReferences) {
-                        string text3 = MiviTro.Professional.Utilities.vdGlobals.GetFileName(document1.FileName);
-                        if (!arrayList1.Contains(text3, true)) {
-                            arrayList1.AddItem(text3);
+                        string detachFileName = MiviTro.Professional.Utilities.vdGlobals.GetFileName(document1.FileName);
+                        if (!detachNames.Contains(detachFileName, true)) {
+                            detachNames.AddItem(detachFileName);
                         }
                     }
-                    foreach (string text4 in arrayList1) {
+                    foreach (string detachName in detachNames) {
                         // The non-short-circuit | makes every name get processed. The result is
                         // true if at least one detach succeeded.
-                        flag1 = (this.Document.TopMostDocumet.ExternalReferences.DetachDocument(text4) | flag1);
+                        xrefSucceeded = (this.Document.TopMostDocumet.ExternalReferences.DetachDocument(detachName) | xrefSucceeded);
                     }
                 }
                 else {
-                    flag1 = this.Document.TopMostDocumet.ExternalReferences.DetachDocument(XrefName);
+                    xrefSucceeded = this.Document.TopMostDocumet.ExternalReferences.DetachDocument(XrefName);
                 }
-                if (flag1) {
+                if (xrefSucceeded) {
                     this.Document.ActiveRender.Invalidate(false);
                 }
             }
-            else if ((text1 == "B")) {
+            else if ((xrefOption == "B")) {
                 if ((XrefName == "*")) {
-                    StringArray arrayList2 = new StringArray();
+                    StringArray bindNames = new StringArray();
                     foreach (vdDocument document2 in this.Document.TopMostDocumet.ExternalReferences) {
-                        string text5 = MiviTro.Professional.Utilities.vdGlobals.GetFileName(document2.FileName);
-                        if (!arrayList2.Contains(text5, true)) {
-                            arrayList2.AddItem(text5);
+                        string bindFileName = MiviTro.Professional.Utilities.vdGlobals.GetFileName(document2.FileName);
+                        if (!bindNames.Contains(bindFileName, true)) {
+                            bindNames.AddItem(bindFileName);
                         }
                     }
-                    foreach (string text6 in arrayList2) {
+                    foreach (string bindName in bindNames) {
                         // As with detach, every collected name is bound, and the result is true if
                         // any bind succeeded.
-                        flag1 = (this.Document.TopMostDocumet.ExternalReferences.BindDocument(text6) | flag1);
+                        xrefSucceeded = (this.Document.TopMostDocumet.ExternalReferences.BindDocument(bindName) | xrefSucceeded);
                     }
                 }
                 else {
-                    flag1 = this.Document.TopMostDocumet.ExternalReferences.BindDocument(XrefName);
+                    xrefSucceeded = this.Document.TopMostDocumet.ExternalReferences.BindDocument(XrefName);
                 }
             }
-            else if ((text1 == "U")) {
+            else if ((xrefOption == "U")) {
                 this.Document.TopMostDocumet.ExternalReferences.UnloadDocument(XrefName);
                 this.Document.ActiveRender.Invalidate(false);
-                flag1 = true;
+                xrefSucceeded = true;
             }
             this.Document.UndoHistory.StoreUndoGroup(false, "XREF");
-            if (flag1) {
+            if (xrefSucceeded) {
                 if ((this.Document != null)) {
                     this.Document.RaiseActionEnd("CmdXref");
                 }
@@ -479,7 +479,7 @@ namespace MiviTro.Professional.ActionUtilities
             else if ((this.Document != null)) {
                 this.Document.RaiseActionError("CmdXref");
             }
-            return flag1;
+            return xrefSucceeded;
         }
 
         #endregion
@@ -540,57 +540,57 @@ namespace MiviTro.Professional.ActionUtilities
             if (((this.Document != null) && this.Document.RaiseActionStart("CmdImage"))) {
                 return false;
             }
-            string text1 = "";
+            string imagePath = "";
             if (((null != FileName) && (null != FileName))) {
                 if ((FileName == "")) {
-                    text1 = this.Document.GetOpenImageFileDlg();
-                    if ((null == text1)) {
+                    imagePath = this.Document.GetOpenImageFileDlg();
+                    if ((null == imagePath)) {
                         return this.RaiseErrorAndFail("CmdImage");
                     }
                 }
                 else {
-                    text1 = FileName;
+                    imagePath = FileName;
                 }
                 // An existing definition found by FindFullPathName is reused only when
                 // FindFullPathFileName also finds it for this path. Otherwise a new definition is
                 // added under a free numbered name.
-                vdImageDef def1 = this.Document.Images.FindFullPathName(text1);
-                if ((null != def1)) {
-                    vdImageDef def2 = this.Document.Images.FindFullPathFileName(text1);
-                    if ((null == def2)) {
-                        string text2 = MiviTro.Professional.Utilities.vdGlobals.GetFileNameWithoutExtension(text1);
-                        string text3 = text2;
+                vdImageDef imageDef = this.Document.Images.FindFullPathName(imagePath);
+                if ((null != imageDef)) {
+                    vdImageDef samePathDef = this.Document.Images.FindFullPathFileName(imagePath);
+                    if ((null == samePathDef)) {
+                        string imageBaseName = MiviTro.Professional.Utilities.vdGlobals.GetFileNameWithoutExtension(imagePath);
+                        string imageDefName = imageBaseName;
                         // Tries name_1 up to name_999. For example, "plan.png" while "plan" is
                         // taken gives "plan_1". If all 999 are taken, the loop ends with
                         // "plan_999" whatever FindName returned.
-                        for (int num1 = 1; (num1 < 1000); num1++) {
-                            text3 = (text2 + "_" + Convert.ToString(num1));
-                            if ((null == this.Document.Images.FindName(text3))) {
+                        for (int nameSuffix = 1; (nameSuffix < 1000); nameSuffix++) {
+                            imageDefName = (imageBaseName + "_" + Convert.ToString(nameSuffix));
+                            if ((null == this.Document.Images.FindName(imageDefName))) {
                                 break;
                             }
                         }
-                        def1 = this.Document.Images.Add(text3, text1);
-                        def1.ActiveFrame = 0;
+                        imageDef = this.Document.Images.Add(imageDefName, imagePath);
+                        imageDef.ActiveFrame = 0;
                     }
                     else {
-                        def1 = def2;
+                        imageDef = samePathDef;
                     }
                 }
                 else {
-                    def1 = this.Document.Images.Add(text1);
-                    if ((null == def1)) {
+                    imageDef = this.Document.Images.Add(imagePath);
+                    if ((null == imageDef)) {
                         return this.RaiseErrorAndFail("CmdImage");
                     }
                 }
                 vdImage item = new vdImage();
                 item.SetUnRegisterDocument(this.Document);
                 item.setDocumentDefaults();
-                item.ImageDefinition = def1;
+                item.ImageDefinition = imageDef;
                 item.ImageScale = 1;
                 // A definition with a PDF image size gets white as its transparent colour, and the
                 // image is scaled by that size's x value instead of 1.
                 if ((item.ImageDefinition.PDFImageSize != (gPoint)null)) {
-                    def1.Transparency = System.Drawing.Color.White;
+                    imageDef.Transparency = System.Drawing.Color.White;
                     item.Display |= VdConstImg.VdImageTransparent;
                     item.ImageScale = item.ImageDefinition.PDFImageSize.x;
                 }
@@ -632,20 +632,20 @@ namespace MiviTro.Professional.ActionUtilities
                 return false;
             }
             if ((StyleName is string)) {
-                string text1 = (string)StyleName;
+                string textStyleName = (string)StyleName;
                 if ((((FontFileName is string) && (null != FontFileName)) && ((((string)FontFileName)) != ""))) {
-                    string text2 = (string)FontFileName;
+                    string textStyleFont = (string)FontFileName;
                     // Height and Width must both be boxed doubles that are zero or greater.
                     // Otherwise nothing is created and an error is raised.
                     if ((((Height is double) && (((double)Height) >= 0))) && (((Width is double) && (((double)Width) >= 0))))
                     {
-                        double num1 = (double)Height;
-                        double num2 = (double)Width;
+                        double textStyleHeight = (double)Height;
+                        double textStyleWidth = (double)Width;
                         // Adding the style and setting it up form a single undo step.
                         this.Document.UndoHistory.StoreUndoGroup(true, "TEXTSTYLE");
-                        vdTextstyle style1 = this.Document.TextStyles.Add(text1);
-                        style1.FontFile = text2;
-                        style1.Height = num1;
+                        vdTextstyle style1 = this.Document.TextStyles.Add(textStyleName);
+                        style1.FontFile = textStyleFont;
+                        style1.Height = textStyleHeight;
                         style1.Update();
                         style1.setDocumentDefaults();
                         this.Document.UndoHistory.StoreUndoGroup(false, "TEXTSTYLE");
@@ -706,19 +706,19 @@ namespace MiviTro.Professional.ActionUtilities
             vdBlock block1;
             gPoint point1;
             gPoint origin;
-            string text1;
+            string makeBlockName;
             if (IsObjectUser(BlockName)) {
                 Prompt("Block Name:");
-                text1 = this.Document.ActionUtility.getUserString();
+                makeBlockName = this.Document.ActionUtility.getUserString();
                 Prompt(null);
-                if (((text1 == null) || (text1 == ""))) {
+                if (((makeBlockName == null) || (makeBlockName == ""))) {
                     return this.RaiseErrorAndFail("CmdMakeBlock");
                 }
             }
             else {
-                text1 = (string)BlockName;
+                makeBlockName = (string)BlockName;
             }
-            block1 = this.Document.Blocks.FindName(text1);
+            block1 = this.Document.Blocks.FindName(makeBlockName);
             // A name that belongs to an external reference is refused. Any other existing block is
             // redefined.
             if (((block1 == null) || !(block1.IsXref))) {
@@ -739,7 +739,7 @@ namespace MiviTro.Professional.ActionUtilities
                 // and no undo group is opened.
                 if (this.CmdSelect(SelectionSet)) {
                     this.Document.UndoHistory.StoreUndoGroup(true, "BLOCK");
-                    block1 = this.Document.Blocks.Add(text1);
+                    block1 = this.Document.Blocks.Add(makeBlockName);
                     // Clearing the entities means redefining an existing block replaces its
                     // contents rather than adding to them.
                     block1.Entities.EraseAll();
@@ -781,21 +781,21 @@ namespace MiviTro.Professional.ActionUtilities
             if ((objx == null)) {
                 return;
             }
-            string text1 = (string)objx;
-            doc.Open(text1);
+            string openFileName = (string)objx;
+            doc.Open(openFileName);
             doc.Redraw(false);
         }
         #endregion
         #region SaveAs
         public static bool SaveAsEx(vdDocument doc) {
-            string text1 = "";
+            string saveFormat = "";
             // The dialog returns the path, or null on cancel, and passes the chosen format through
-            // text1.
-            string text2 = doc.GetSaveFileNameDlg(doc.FileName, out text1);
-            if ((null == text2)) {
+            // saveFormat.
+            string saveFileName = doc.GetSaveFileNameDlg(doc.FileName, out saveFormat);
+            if ((null == saveFileName)) {
                 return false;
             }
-            return doc.SaveAs(text2, null, text1);
+            return doc.SaveAs(saveFileName, null, saveFormat);
         }
 
         #endregion
@@ -850,15 +850,15 @@ namespace MiviTro.Professional.ActionUtilities
             Prompt(null);
             if ((null != point1)) {
                 Prompt("Select Second Point:");
-                object obj1 = this.Document.ActionUtility.getUserDist(point1);
+                object pickedDistance = this.Document.ActionUtility.getUserDist(point1);
                 Prompt(null);
-                if ((null != obj1)) {
+                if ((null != pickedDistance)) {
                     if (showdialogresult) {
                         // The message shows the localized word "Distance" and the length formatted
                         // in the document's linear units.
-                        MessageBox.Show(GlobalizedDictionary.Dictionary["Distance"] + " : " + Document.lunits.FormatLength((double)obj1));
+                        MessageBox.Show(GlobalizedDictionary.Dictionary["Distance"] + " : " + Document.lunits.FormatLength((double)pickedDistance));
                     }
-                    distance = (double)obj1;
+                    distance = (double)pickedDistance;
                     if ((this.Document != null)) {
                         this.Document.RaiseActionEnd("cmdDistance");
                     }
@@ -894,30 +894,30 @@ namespace MiviTro.Professional.ActionUtilities
             if (((this.Document != null) && this.Document.RaiseActionStart("CmdArea"))) {
                 return false;
             }
-            string text1 = "";
+            string areaMode = "";
             vdFigure figure1 = null;
             if (IsObjectUser(type)) {
                 Prompt("(P)oints / (E)ntity [(E)ntity]:");
                 // The typed answers P/p and E/e map to "Points" and "Entity". An empty answer
                 // takes the default "Entity".
                 this.Document.ActionUtility.SetAcceptedStringValues(new string[] { "Points;P;p", "Entity;E;e" }, "Entity");
-                string text2 = this.Document.ActionUtility.getUserString();
+                string areaAnswer = this.Document.ActionUtility.getUserString();
                 Prompt(null);
-                if ((text2 == null))
+                if ((areaAnswer == null))
                 {
                     return this.RaiseErrorAndFail("CmdArea");
                 }
-                if ((text2 == "Points"))
+                if ((areaAnswer == "Points"))
                 {
-                    text1 = "P";
+                    areaMode = "P";
                 }
                 else
                 {
-                    if ((text2 != "Entity"))
+                    if ((areaAnswer != "Entity"))
                     {
                         return this.RaiseErrorAndFail("CmdArea");
                     }
-                    text1 = "E";
+                    areaMode = "E";
                 }
             }
             else if (!(type is string) || (!(((string)type).ToUpper(CultureInfo.InvariantCulture) == "P") && !(((string)type).ToUpper(CultureInfo.InvariantCulture) == "E")))
@@ -926,11 +926,11 @@ namespace MiviTro.Professional.ActionUtilities
             }
             else
             {
-                text1 = ((string)type).ToUpper(CultureInfo.InvariantCulture);
+                areaMode = ((string)type).ToUpper(CultureInfo.InvariantCulture);
             }
             if (IsObjectUser(fig))
             {
-                if ((text1 == "E"))
+                if ((areaMode == "E"))
                 {
                     Prompt("Select a Figure");
                     gPoint point1;
@@ -943,7 +943,7 @@ namespace MiviTro.Professional.ActionUtilities
                 }
                 else
                 {
-                    if (!(text1 == "P"))
+                    if (!(areaMode == "P"))
                     {
                         return this.RaiseErrorAndFail("CmdArea");
                     }
