@@ -33,9 +33,9 @@ namespace MiviTro.Professional.ActionUtilities
             }
             // This copy of World2UserMatrix is written back after the loop on every exit path,
             // including failures.
-            Matrix matrix = new Matrix(this.Document.World2UserMatrix);
-            Matrix matrix2 = this.Document.User2WorldMatrix;
-            bool flag = false;
+            Matrix savedWorld2User = new Matrix(this.Document.World2UserMatrix);
+            Matrix dimToWorld = this.Document.User2WorldMatrix;
+            bool dimSucceeded = false;
             vdFigure figure = null;
             object[] objArray = null;
             ActionDimension action = null;
@@ -45,9 +45,9 @@ namespace MiviTro.Professional.ActionUtilities
             gPoint point3 = null;
             gPoint point4 = null;
             gPoint point8 = null;
-            int num = -1;
-            double num2 = 0.0;
-            bool flag3 = true;
+            int dimSegmentIndex = -1;
+            double previewRotation = 0.0;
+            bool useAsReference = true;
             // This loop runs once. Every break jumps to the shared cleanup below, which restores
             // World2UserMatrix and raises RaiseActionError.
             do
@@ -66,8 +66,8 @@ namespace MiviTro.Professional.ActionUtilities
                         // The picked circle or arc and its pick point go back in through the
                         // object[] form. The events for this command are raised here, and the
                         // method returns before the shared cleanup.
-                        flag = this.CmdDim(Type, new object[] { figure, point4 }, Position, Rotation);
-                        if (flag)
+                        dimSucceeded = this.CmdDim(Type, new object[] { figure, point4 }, Position, Rotation);
+                        if (dimSucceeded)
                         {
                             if (this.Document != null)
                             {
@@ -78,7 +78,7 @@ namespace MiviTro.Professional.ActionUtilities
                         {
                             this.Document.RaiseActionError("CmdDim");
                         }
-                        return flag;
+                        return dimSucceeded;
                     }
                     if (Type == VdConstDimType.dim_Angular)
                     {
@@ -145,13 +145,13 @@ namespace MiviTro.Professional.ActionUtilities
                         {
                             // The figure is a temporary one built from raw points, so it is never
                             // stored as the dimension's ReferenceObj.
-                            flag3 = false;
+                            useAsReference = false;
                             // This converts the points to world space in place. The pick point is
                             // then taken back to user space with the saved World2User copy,
                             // because object[] pick points are user-space.
-                            matrix2.Transform(points);
+                            dimToWorld.Transform(points);
                             figure = new vdLine(points[0], points[1]);
-                            objArray = new object[] { figure, matrix.Transform(points[0]) };
+                            objArray = new object[] { figure, savedWorld2User.Transform(points[0]) };
                         }
                         else
                         {
@@ -159,7 +159,7 @@ namespace MiviTro.Professional.ActionUtilities
                             {
                                 break;
                             }
-                            flag3 = false;
+                            useAsReference = false;
                             vdArc arc = new vdArc();
                             figure = arc;
                             arc.Center = points[0];
@@ -171,7 +171,7 @@ namespace MiviTro.Professional.ActionUtilities
                             arc.EndAngle = arc.Center.GetAngle(points[2]);
                             // The arc is built in user coordinates and then moved to world, while
                             // points[1] is kept in user space as the pick point.
-                            arc.Transformby(matrix2);
+                            arc.Transformby(dimToWorld);
                             objArray = new object[] { figure, points[1] };
                         }
                     }
@@ -225,8 +225,8 @@ namespace MiviTro.Professional.ActionUtilities
                             {
                                 break;
                             }
-                            num = polyline.SegmentIndexFromPoint(point9, Globals.DefaultPointEquality);
-                            if (num == -1)
+                            dimSegmentIndex = polyline.SegmentIndexFromPoint(point9, Globals.DefaultPointEquality);
+                            if (dimSegmentIndex == -1)
                             {
                                 break;
                             }
@@ -290,12 +290,12 @@ namespace MiviTro.Professional.ActionUtilities
                             point4 = this.Document.User2WorldMatrix.Transform(point4);
                             // SegmentIndexFromPoint returns -1 when the pick is on no segment, and
                             // that ends the command as a failure.
-                            num = pline.SegmentIndexFromPoint(point4, Globals.DefaultPointEquality);
-                            if (num == -1)
+                            dimSegmentIndex = pline.SegmentIndexFromPoint(point4, Globals.DefaultPointEquality);
+                            if (dimSegmentIndex == -1)
                             {
                                 break;
                             }
-                            vdCurve figureAtSegmentIndex = pline.GetFigureAtSegmentIndex(num);
+                            vdCurve figureAtSegmentIndex = pline.GetFigureAtSegmentIndex(dimSegmentIndex);
                             if ((figureAtSegmentIndex == null) || !(figureAtSegmentIndex is vdArc))
                             {
                                 break;
@@ -305,16 +305,16 @@ namespace MiviTro.Professional.ActionUtilities
                                 // The arc segment is dimensioned by a nested call. The new
                                 // dimension is taken as the last entity in the layout and then
                                 // linked to the whole polyline, with the segment index in param1.
-                                flag = this.CmdDim(VdConstDimType.dim_Radial, new object[] { figureAtSegmentIndex, objArray[1] }, Position, Rotation);
-                                if (flag)
+                                dimSucceeded = this.CmdDim(VdConstDimType.dim_Radial, new object[] { figureAtSegmentIndex, objArray[1] }, Position, Rotation);
+                                if (dimSucceeded)
                                 {
                                     entity = this.Document.ActionLayout.Entities.Last as vdDimension;
                                 }
                             }
                             else if (Type == VdConstDimType.dim_Diameter)
                             {
-                                flag = this.CmdDim(VdConstDimType.dim_Diameter, new object[] { figureAtSegmentIndex, objArray[1] }, Position, Rotation);
-                                if (flag)
+                                dimSucceeded = this.CmdDim(VdConstDimType.dim_Diameter, new object[] { figureAtSegmentIndex, objArray[1] }, Position, Rotation);
+                                if (dimSucceeded)
                                 {
                                     entity = this.Document.ActionLayout.Entities.Last as vdDimension;
                                 }
@@ -324,9 +324,9 @@ namespace MiviTro.Professional.ActionUtilities
                                 if (figure is vdPolyline)
                                 {
                                     entity.ReferenceObj = figure;
-                                    entity.param1 = num;
+                                    entity.param1 = dimSegmentIndex;
                                 }
-                                if (flag)
+                                if (dimSucceeded)
                                 {
                                     if (this.Document != null)
                                     {
@@ -340,7 +340,7 @@ namespace MiviTro.Professional.ActionUtilities
                             }
                             // Events are raised here only when a nested dimension was found. The
                             // method returns before the shared cleanup.
-                            return flag;
+                            return dimSucceeded;
                         }
                         if (Type == VdConstDimType.dim_Diameter)
                         {
@@ -352,7 +352,7 @@ namespace MiviTro.Professional.ActionUtilities
                         }
                         // Radial and diameter points are in the figure's ECS, so the finished
                         // dimension is moved by that ECS instead of by User2World.
-                        matrix2 = figure.ECSMatrix;
+                        dimToWorld = figure.ECSMatrix;
                     }
                     else
                     {
@@ -376,23 +376,23 @@ namespace MiviTro.Professional.ActionUtilities
                             vdPolyline polyline3 = figure as vdPolyline;
                             point4 = objArray[1] as gPoint;
                             point4 = this.Document.User2WorldMatrix.Transform(point4);
-                            num = polyline3.SegmentIndexFromPoint(point4, Globals.DefaultPointEquality);
-                            if (num == -1)
+                            dimSegmentIndex = polyline3.SegmentIndexFromPoint(point4, Globals.DefaultPointEquality);
+                            if (dimSegmentIndex == -1)
                             {
                                 break;
                             }
-                            vdCurve obj2 = polyline3.GetFigureAtSegmentIndex(num);
-                            if (obj2 == null)
+                            vdCurve dimSegment = polyline3.GetFigureAtSegmentIndex(dimSegmentIndex);
+                            if (dimSegment == null)
                             {
                                 break;
                             }
-                            if (obj2 is vdLine)
+                            if (dimSegment is vdLine)
                             {
                                 // A straight polyline segment is dimensioned as aligned, even when
                                 // Horizontal was asked for. The last layout entity is then tied to
                                 // the polyline and its segment index.
-                                flag = this.CmdDim(VdConstDimType.dim_Aligned, new object[] { obj2, objArray[1] }, Position, Rotation);
-                                if (flag)
+                                dimSucceeded = this.CmdDim(VdConstDimType.dim_Aligned, new object[] { dimSegment, objArray[1] }, Position, Rotation);
+                                if (dimSucceeded)
                                 {
                                     entity = this.Document.ActionLayout.Entities.Last as vdDimension;
                                 }
@@ -401,9 +401,9 @@ namespace MiviTro.Professional.ActionUtilities
                                     if (figure is vdPolyline)
                                     {
                                         entity.ReferenceObj = figure;
-                                        entity.param1 = num;
+                                        entity.param1 = dimSegmentIndex;
                                     }
-                                    if (flag)
+                                    if (dimSucceeded)
                                     {
                                         if (this.Document != null)
                                         {
@@ -415,16 +415,16 @@ namespace MiviTro.Professional.ActionUtilities
                                         this.Document.RaiseActionError("CmdDim");
                                     }
                                 }
-                                return flag;
+                                return dimSucceeded;
                             }
-                            if (!(obj2 is vdArc))
+                            if (!(dimSegment is vdArc))
                             {
                                 break;
                             }
                             // Arc segments are measured as the straight chord between their end
                             // points.
-                            point2 = ((vdArc)obj2).getStartPoint();
-                            point3 = ((vdArc)obj2).getEndPoint();
+                            point2 = ((vdArc)dimSegment).getStartPoint();
+                            point3 = ((vdArc)dimSegment).getEndPoint();
                             point2 = this.Document.World2UserMatrix.Transform(point2);
                             point3 = this.Document.World2UserMatrix.Transform(point3);
                         }
@@ -464,7 +464,7 @@ namespace MiviTro.Professional.ActionUtilities
                         point4 = action.Value as gPoint;
                         // This is the rotation the preview ended with. It is used only if
                         // AutoRotated is still true.
-                        num2 = ((vdDimension)action.Entity).Rotation;
+                        previewRotation = ((vdDimension)action.Entity).Rotation;
                     }
                 }
                 else if ((Type != VdConstDimType.dim_Diameter) && (Type != VdConstDimType.dim_Radial))
@@ -508,14 +508,14 @@ namespace MiviTro.Professional.ActionUtilities
                 }
                 else
                 {
-                    entity.Rotation = num2;
+                    entity.Rotation = previewRotation;
                 }
                 if (point4 != null)
                 {
                     entity.LinePosition = point4;
                 }
                 entity.Update();
-                entity.Transformby(matrix2);
+                entity.Transformby(dimToWorld);
                 // HorizontalRotation is the angle of the entity's ECS X axis as seen in user
                 // space. It is measured from ECS (0,0) to (1,0), both taken to user space.
                 gPoint point10 = this.Document.World2UserMatrix.Transform(entity.ECSMatrix.Transform(new gPoint(0.0, 0.0)));
@@ -556,40 +556,40 @@ namespace MiviTro.Professional.ActionUtilities
                 {
                     // Only figures supplied by the caller or picked by the user become
                     // ReferenceObj. Figures built from point lists never do.
-                    if (flag3)
+                    if (useAsReference)
                     {
                         entity.ReferenceObj = figure;
                     }
                 }
                 else if (((Type == VdConstDimType.dim_Aligned) || (Type == VdConstDimType.dim_Rotated)) && (figure is vdLine))
                 {
-                    if (flag3)
+                    if (useAsReference)
                     {
                         entity.ReferenceObj = figure;
                     }
                 }
                 else if ((Type == VdConstDimType.dim_Angular) && (figure is vdArc))
                 {
-                    if (flag3)
+                    if (useAsReference)
                     {
                         entity.ReferenceObj = figure;
                     }
                 }
-                else if ((figure is vdPolyline) && flag3)
+                else if ((figure is vdPolyline) && useAsReference)
                 {
                     entity.ReferenceObj = figure;
-                    entity.param1 = num;
+                    entity.param1 = dimSegmentIndex;
                 }
                 Document.UndoHistory.StoreUndoGroup(false, "CmdDim");
                 Document.ActionDrawFigure(entity);
-                flag = true;
+                dimSucceeded = true;
             } while (false);
             // The saved matrix is restored with undo recording off, so the restore is not
             // undoable.
             Document.UndoHistory.PushEnable(false);
-            Document.World2UserMatrix = matrix;
+            Document.World2UserMatrix = savedWorld2User;
             Document.UndoHistory.PopEnable();
-            if (flag)
+            if (dimSucceeded)
             {
                 if (Document != null)
                 {
@@ -600,7 +600,7 @@ namespace MiviTro.Professional.ActionUtilities
             {
                 Document.RaiseActionError("CmdDim");
             }
-            return flag;
+            return dimSucceeded;
         }
 
         /// <summary>
