@@ -2415,7 +2415,7 @@ namespace MiviTro.Geometry
             if (Normal == null)
                 Normal = new Vector(0, 0, 1);
 
-            bool flag = true;
+            bool vertexRemoved = true;
 
             Vector a = new Vector();
             Vector b = new Vector();
@@ -2442,9 +2442,9 @@ namespace MiviTro.Geometry
             // This is ear clipping. It repeats passes while a pass removed a vertex and more than
             // a triangle remains. A pass that removes nothing ends the loop, so a polygon that
             // cannot be fully clipped still terminates with fewer triangles.
-            while (flag && (nCCW > 3))
+            while (vertexRemoved && (nCCW > 3))
             {
-                flag = false;
+                vertexRemoved = false;
                 int m = 0;
                 int n = 1;
                 int p = 2;
@@ -2477,7 +2477,7 @@ namespace MiviTro.Geometry
                                 // now shifted into slot n.
                                 Index.RemoveAt(n);
                                 nCCW--;
-                                flag = true;
+                                vertexRemoved = true;
                             }
                             break;
                         case -1:
@@ -2488,7 +2488,7 @@ namespace MiviTro.Geometry
                         case 0:
                             Index.RemoveAt(n);
                             nCCW--;
-                            flag = true;
+                            vertexRemoved = true;
                             break;
                     }
                 }
@@ -2510,7 +2510,7 @@ namespace MiviTro.Geometry
 
 			int ret=0;
             Int32Array intret = new Int32Array();
-			bool flag=true;
+			bool vertexRemoved=true;
 
 			Vector a=new Vector();
 			Vector b=new Vector();
@@ -2550,9 +2550,9 @@ namespace MiviTro.Geometry
                 Index[nCCW] = Index[0];
             }
 
-            while (flag && (nCCW > 3))		               // Clip ears recursively
+            while (vertexRemoved && (nCCW > 3))		               // Clip ears recursively
             {
-                flag = false;
+                vertexRemoved = false;
 
                 int m = 0;
                 int n = 1;
@@ -2580,7 +2580,7 @@ namespace MiviTro.Geometry
                                 // RemoveVertex shifts the later indices left by one and returns
                                 // the count reduced by one.
                                 nCCW = RemoveVertex(Index, n, nCCW);
-                                flag = true;
+                                vertexRemoved = true;
                                 continue;
                             }
                         case -1:
@@ -2590,7 +2590,7 @@ namespace MiviTro.Geometry
                             continue;
                         case 0:
                             nCCW = RemoveVertex(Index, n, nCCW);
-                            flag = true;
+                            vertexRemoved = true;
                             continue;
                     }
                 }
@@ -2610,7 +2610,7 @@ namespace MiviTro.Geometry
 
 			int ret=0;
             gTriangles TempTri = new gTriangles();
-			bool flag=true;
+			bool vertexRemoved=true;
 
 			Vector a=new Vector();
 			Vector b=new Vector();
@@ -2646,9 +2646,9 @@ namespace MiviTro.Geometry
                 Index[nCCW] = Index[0];
             }
 
-            while (flag && (nCCW > 3))		               // Clip ears recursively
+            while (vertexRemoved && (nCCW > 3))		               // Clip ears recursively
             {
-                flag = false;
+                vertexRemoved = false;
 
                 int m = 0;
                 int n = 1;
@@ -2672,7 +2672,7 @@ namespace MiviTro.Geometry
                                 TempTri.AddItem(new gTriangle( this[Index[m]], this[Index[n]], this[Index[p]]));
 
                                 nCCW = RemoveVertex(Index, n, nCCW);
-                                flag = true;
+                                vertexRemoved = true;
                                 continue;
                             }
                         case -1:
@@ -2682,7 +2682,7 @@ namespace MiviTro.Geometry
                             continue;
                         case 0:
                             nCCW = RemoveVertex(Index, n, nCCW);
-                            flag = true;
+                            vertexRemoved = true;
                             continue;
                     }
                 }
