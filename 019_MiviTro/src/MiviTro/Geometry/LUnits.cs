@@ -247,31 +247,31 @@ namespace MiviTro.Geometry
                     // over. The 0.000001 stops a value a hair under a whole foot from dropping to
                     // the foot below. For example, 30.5 with precision 2 gives 2 feet and 6.5
                     // inches, shown as 2'-6.50".
-                    int num = (int)(length / 12 + 0.000001);
-                    double reminder = length - num * 12;
+                    int wholeFeet = (int)(length / 12 + 0.000001);
+                    double reminder = length - wholeFeet * 12;
                     // A remainder that is only rounding noise is treated as zero, so an exact
                     // number of feet prints as feet alone, such as 2'.
                     if (Globals.AreEqual(reminder, 0, Globals.DefaultLinearEquality))
                         reminder = 0;
                     if (Globals.AreEqual(reminder, 0, equaldouble))
                     {
-                        str = num.ToString() + "'";
+                        str = wholeFeet.ToString() + "'";
                     }
                     else
                     {
-                        string str1 = num.ToString() + "'";
+                        string feetText = wholeFeet.ToString() + "'";
                         // When there are no whole feet, only the inch part is shown, with no
                         // leading 0'- part.
-                        if (num == 0)
-                            str1 = "";
-                        string str2 = reminder.ToString(formatstr, MiviTro.Serialize.Activator.GetNumberFormat());
+                        if (wholeFeet == 0)
+                            feetText = "";
+                        string inchText = reminder.ToString(formatstr, MiviTro.Serialize.Activator.GetNumberFormat());
                         if ((this.Zeros & LZeroSuppression.DecimalLeading) > 0)
-                            str2 = str2.TrimStart(new char[] { '0' });
-                        if ((this.Zeros & LZeroSuppression.DecimalTrailing) > 0 && (str2.IndexOf(".", StringComparison.Ordinal) >= 0))
-                            str2 = str2.TrimEnd(new char[] { '0' });
-                        str2 = str2 + "\"";
+                            inchText = inchText.TrimStart(new char[] { '0' });
+                        if ((this.Zeros & LZeroSuppression.DecimalTrailing) > 0 && (inchText.IndexOf(".", StringComparison.Ordinal) >= 0))
+                            inchText = inchText.TrimEnd(new char[] { '0' });
+                        inchText = inchText + "\"";
 
-                        str = (str1 != "" ? str1 + "-" : "") + str2;
+                        str = (feetText != "" ? feetText + "-" : "") + inchText;
                     }
                     break;
                 case LUnitType.lu_Architectural:
@@ -280,16 +280,16 @@ namespace MiviTro.Geometry
                         // example, 30.5 with precision 4 gives denom 16, 2 feet, 6 inches and e =
                         // 8.
                         int denom = (int)Math.Pow(2.0, (double)precision);
-                        num = (int)(length / 12 + 0.000001);
-                        int r = (int)(length - num * 12);
+                        wholeFeet = (int)(length / 12 + 0.000001);
+                        int r = (int)(length - wholeFeet * 12);
                         // A remainder of 12 inches is carried over as one more foot, so the inches
                         // shown stay in the range 0 to 11.
                         if (r == 12)
                         {
                             r = 0;
-                            ++num;
+                            ++wholeFeet;
                         }
-                        int e = (int)((length - r - num * 12) * denom + 0.5 / denom);
+                        int e = (int)((length - r - wholeFeet * 12) * denom + 0.5 / denom);
 
                         // When the fraction rounds up to a whole inch, it is carried into the
                         // inches, and from there into the feet if needed.
@@ -300,7 +300,7 @@ namespace MiviTro.Geometry
                             if (r == 12)
                             {
                                 r = 0;
-                                ++num;
+                                ++wholeFeet;
                             }
                         }
                         // The fraction is reduced while both parts are even. For example, 8/16
@@ -310,12 +310,12 @@ namespace MiviTro.Geometry
                             e /= 2;
                             denom /= 2;
                         }
-                        string numstr = num.ToString() + "'";
+                        string numstr = wholeFeet.ToString() + "'";
                         string rstr = r.ToString() + " ";
                         string estr = e.ToString() + "/" + denom.ToString();
                         if (e == 0)
                             estr = "";
-                        if (num == 0)
+                        if (wholeFeet == 0)
                             numstr = "";
                         // The Inches flag only removes a zero inch count. A fraction after it is
                         // still shown.
