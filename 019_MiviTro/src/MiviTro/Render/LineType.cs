@@ -300,14 +300,14 @@ namespace MiviTro.Render
 				return false;
 			if (obj == (object)this)
 				return true;
-			LineType obj2 = (LineType)obj;
-			if (IsDPIScale != obj2.IsDPIScale)
+			LineType other = (LineType)obj;
+			if (IsDPIScale != other.IsDPIScale)
 				return false;
-			if (Segments.Count != obj2.Segments.Count)
+			if (Segments.Count != other.Segments.Count)
 				return false;
 			for (int i = 0; i < Segments.Count; i++)
 			{
-				if (Segments[i] != obj2.Segments[i])
+				if (Segments[i] != other.Segments[i])
 					return false;
 			}
 			return true;
