@@ -107,29 +107,29 @@ namespace MiviTro.Professional.ActionUtilities {
 
       if (Document != null)
       {
-        string str1 = null;
-        string str2 = null;
+        string firstDrawingPath = null;
+        string secondDrawingPath = null;
         if (IsObjectUser(Drawing1Path))
         {
-          str1 = Document.GetOpenFileNameDlg(0, "", 0) as string;
-          if (str1 == null) return -1;
+          firstDrawingPath = Document.GetOpenFileNameDlg(0, "", 0) as string;
+          if (firstDrawingPath == null) return -1;
         }
-        else str1 = (string)Drawing1Path;
+        else firstDrawingPath = (string)Drawing1Path;
 
         if (IsObjectUser(Drawing2Path))
         {
           // The first path is passed in so the second dialog starts from the first file.
-          str2 = Document.GetOpenFileNameDlg(0, str1, 0) as string;
-          if (str2 == null) return -1;
+          secondDrawingPath = Document.GetOpenFileNameDlg(0, firstDrawingPath, 0) as string;
+          if (secondDrawingPath == null) return -1;
         }
-        else str2 = (string)Drawing2Path;
+        else secondDrawingPath = (string)Drawing2Path;
 
 
         string fullName1;
         string fullName2;
         // Both names must resolve before either document is created. If the first lookup fails,
         // the second is never tried.
-        if (Document.FindFile(str1, out fullName1) && Document.FindFile(str2, out fullName2))
+        if (Document.FindFile(firstDrawingPath, out fullName1) && Document.FindFile(secondDrawingPath, out fullName2))
         {
           vdDocument doc1 = new vdDocument(true);
           vdDocument doc2 = new vdDocument(true);

@@ -363,14 +363,14 @@ namespace MiviTro.Professional.ActionUtilities
 								break;
 							case "Save":
 								Prompt("Specify a name for the UCS:");
-								string str2 = Document.ActionUtility.getUserString();
+								string saveUcsName = Document.ActionUtility.getUserString();
 								Prompt(null);
-								vdNamedUCS namedUCS2 = Document.NamedUCSs.FindName(str2);
+								vdNamedUCS namedUCS2 = Document.NamedUCSs.FindName(saveUcsName);
 								// A new name stores a copy of the current user matrix. An existing
 								// name is overwritten only when the user answers Yes.
 								if (namedUCS2 == null)
 								{
-									namedUCS2 = new vdNamedUCS(Document , str2);
+									namedUCS2 = new vdNamedUCS(Document , saveUcsName);
 									namedUCS2.UCSMatrix = Document.ActiveLayOut.World2UserMatrix;
 									Document.NamedUCSs.AddItem(namedUCS2);
 								}
@@ -386,9 +386,9 @@ namespace MiviTro.Professional.ActionUtilities
 								break;
 							case "Delete":
 								Prompt("Specify the name of the UCS to Delete:");
-								string str3 = Document.ActionUtility.getUserString();
+								string deleteUcsName = Document.ActionUtility.getUserString();
 								Prompt(null);
-								vdNamedUCS namedUCS3 = Document.NamedUCSs.FindName(str3);
+								vdNamedUCS namedUCS3 = Document.NamedUCSs.FindName(deleteUcsName);
 								if (namedUCS3 != null)
 									namedUCS3.Deleted = true;
 								continueComm = false;
