@@ -83,12 +83,12 @@ namespace MiviTro.Geometry
                 v = Vector.CreateExtrusion(int3, ptOnArc);
             ///check if ptonLine is left or right of the line
             double dir;
-            bool flag;
+            bool pickInsideArc;
             // Pick on the line outside the arc circle means the fillet sits outside the arc, so
             // the offset circle grows; inside means it shrinks.
             if (aCenter.Distance2D(ptOnLine) >= aRad)
-            { dir = 1; flag = false; }
-            else { dir = -1; flag = true; }
+            { dir = 1; pickInsideArc = false; }
+            else { dir = -1; pickInsideArc = true; }
             //ok now move defining points of the line to create an offset line using the direction of the fillet
             if (Globals.AreEqual(lP1.Distance2D(lP2), 0))
                 return false;
@@ -202,14 +202,14 @@ namespace MiviTro.Geometry
             ///if the line direction is equal with new arc tanget direction at the line then
             if (Globals.AreEqual(Globals.GetAngle(lP1, lP2), Globals.GetAngle(newArcEnd, result2), 1e-6))
             {
-                if (flag)
+                if (pickInsideArc)
                     lP2 = result2;
                 else
                     lP1 = result2;
             }
             else
                 //if the line direction is not equal with new arc tangent line then
-                if (flag)
+                if (pickInsideArc)
                 lP1 = result2;
             else
                 lP2 = result2;
