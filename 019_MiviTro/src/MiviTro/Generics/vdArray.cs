@@ -322,12 +322,12 @@ namespace MiviTro.Generics
                 // Doubles the current length, or uses the requested minimum if that is larger.
                 // Example: length 8 with min 9 gives 16, and length 8 with min 40 gives 40. A
                 // doubled value that overflows to negative or exceeds MaxItems is cut to MaxItems.
-                int num2 = (this._items.Length == 0) ? _defaultCapacity : (this._items.Length * 2);
-                if ((num2 < 0) || (num2 > maxItems))
-                    num2 = maxItems;
-                if (num2 < min)
-                    num2 = min;
-                this.Capacity = num2;
+                int newCapacity = (this._items.Length == 0) ? _defaultCapacity : (this._items.Length * 2);
+                if ((newCapacity < 0) || (newCapacity > maxItems))
+                    newCapacity = maxItems;
+                if (newCapacity < min)
+                    newCapacity = min;
+                this.Capacity = newCapacity;
             }
         }
         public virtual int Count
