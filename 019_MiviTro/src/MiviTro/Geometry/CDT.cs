@@ -63,20 +63,20 @@ namespace MiviTro.Geometry
                 t2 = points[this.indexP2];
                 t3 = points[this.indexP3];
             }
-            bool flag = Math.Abs((double)(y1 - y2)) < eps;
-            bool flag2 = Math.Abs((double)(y2 - y3)) < eps;
+            bool edge12Horizontal = Math.Abs(y1 - y2) < eps;
+            bool edge23Horizontal = Math.Abs(y2 - y3) < eps;
             double slope2 = 0.0;
             double midX2 = 0.0;
             // When both edges are horizontal within eps the points are collinear. The radius stays
             // 0, so InCircle always returns false.
-            if (flag && flag2)
+            if (edge12Horizontal && edge23Horizontal)
             {
                 return;
             }
             // A horizontal edge 1-2 has a vertical bisector at x = (x1+x2)/2, and the center lies
             // on the bisector of edge 2-3. For (0,0),(2,0),(0,2) that gives center (1,1) and rsqr
             // 2.
-            if (flag)
+            if (edge12Horizontal)
             {
                 slope2 = -(x3 - x2) / (y3 - y2);
                 midX2 = (x2 + x3) / 2.0;
@@ -84,7 +84,7 @@ namespace MiviTro.Geometry
                 this.centerx = (x2 + x1) / 2.0;
                 this.centery = (slope2 * (this.centerx - midX2)) + midY2;
             }
-            else if (flag2)
+            else if (edge23Horizontal)
             {
                 double slope1 = -(x2 - x1) / (y2 - y1);
                 x1 = (x1 + x2) / 2.0;
