@@ -225,9 +225,9 @@ namespace MiviTro.Render
             p1out.x = p1.x; p1out.y = p1.y;
             p2out.x = p2.x; p2out.y = p2.y;
             uint outST, outE;
-            bool flag;
+            bool clipDone;
             int orthotimh = 0;  //  0 inside  1 Trivial reject   2 Output
-            flag = false;
+            clipDone = false;
             do
             {
                 // Outcodes use bit 1 for left, 2 for right, 4 for below and 8 for above. The x
@@ -241,8 +241,8 @@ namespace MiviTro.Render
 
                 // A bit shared by both ends means the whole segment lies beyond one edge. Both
                 // codes zero means both ends are inside.
-                if ((outST & outE) > 0) { flag = true; orthotimh = 1; }
-                else if ((outST | outE) == 0) flag = true;
+                if ((outST & outE) > 0) { clipDone = true; orthotimh = 1; }
+                else if ((outST | outE) == 0) clipDone = true;
                 else
                 {
                     orthotimh = 2;  //output
@@ -305,7 +305,7 @@ namespace MiviTro.Render
                     }
                 }
             }
-            while (!flag);
+            while (!clipDone);
             // Code 2 is returned even if later passes end in a trivial reject. A segment that
             // crosses a corner region but misses the rectangle can therefore end up as 1 after
             // starting as 2.
@@ -332,9 +332,9 @@ namespace MiviTro.Render
             p1out.z = p1.z;
             p2out.z = p2.z;
             uint outST, outE;
-            bool flag;
+            bool clippingDone;
             int orthotimh = 0;  //  0 inside  1 Trivial reject   2 Output
-            flag = false;
+            clippingDone = false;
             do
             {
                 outST = outE = 0;
@@ -344,8 +344,8 @@ namespace MiviTro.Render
                 if (p2out.x < _xmin) outE |= 1; else if (p2out.x > _xmax) outE |= 2;
                 if (p2out.y < _ymin) outE |= 4; else if (p2out.y > _ymax) outE |= 8;
 
-                if ((outST & outE) > 0) { flag = true; orthotimh = 1; }
-                else if ((outST | outE) == 0) flag = true;
+                if ((outST & outE) > 0) { clippingDone = true; orthotimh = 1; }
+                else if ((outST | outE) == 0) clippingDone = true;
                 else
                 {
                     orthotimh = 2;  //output
@@ -398,7 +398,7 @@ namespace MiviTro.Render
                     }
                 }
             }
-            while (!flag);
+            while (!clippingDone);
 
             // Z is recomputed from the original segment after x and y are clipped, by linear
             // interpolation along whichever axis has extent.
