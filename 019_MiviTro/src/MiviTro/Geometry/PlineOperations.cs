@@ -279,7 +279,7 @@ namespace MiviTro.Geometry
                 //make all the open plines to one single open pline !!!
                 //start check from last offset Pline
                 int start=0;
-                bool flag = false;
+                bool anyJoined = false;
                 for (int i = 1; i < ret.Count; i++)
                 {
 
@@ -293,7 +293,7 @@ namespace MiviTro.Geometry
                             ret[start] = jVer;
                             ver.RemoveAll();
 
-                            flag = true;
+                            anyJoined = true;
 
                         }
                         else
@@ -303,7 +303,7 @@ namespace MiviTro.Geometry
 
 
                 }
-                if (flag)
+                if (anyJoined)
                 {
                     Generics.vdArray<Vertexes> retClone = new Generics.vdArray<MiviTro.Geometry.Vertexes>();
                     foreach (Vertexes ver1 in ret)
