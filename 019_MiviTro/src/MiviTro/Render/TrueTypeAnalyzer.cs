@@ -469,7 +469,7 @@ namespace MiviTro.Render
 				
 				if (glyphlines!=null)
 				{
-					int num=0;
+					int pointsSeen=0;
 					foreach(gPoints pts in glyphlines)
 					{
 						// Polylines with fewer than two points do not count toward the extents.
@@ -478,7 +478,7 @@ namespace MiviTro.Render
 					
 						for(int i=0;i<pts.Count;i++)
 						{
-							if (num==0)
+							if (pointsSeen==0)
 							{
 								xmin=pts[i].x;
 								ymin=pts[i].y;
@@ -492,7 +492,7 @@ namespace MiviTro.Render
 								xmax=Math.Max(xmax, pts[i].x );
 								ymax=Math.Max(ymax, pts[i].y );
 							}
-							num++;
+							pointsSeen++;
 						}
 					}
 				}
@@ -523,14 +523,14 @@ namespace MiviTro.Render
 					PathData pd=gPath.PathData;
 					if (pd.Points.Length!=0)
 					{
-						int num=0;
+						int outlinePointsSeen=0;
 						gPoints outline=new gPoints();
 						for (int i=0;i<pd.Points.Length;i++)
 						{
 							// Y is negated because GDI+ y grows downward while the outline's y
 							// grows upward.
 							gPoint pt=new gPoint(pd.Points[i].X , -pd.Points[i].Y);
-							if (num==0)
+							if (outlinePointsSeen==0)
 							{
 								xmin=pt.x;
 								ymin=pt.y;
@@ -544,7 +544,7 @@ namespace MiviTro.Render
 								xmax=Math.Max(xmax, pt.x );
 								ymax=Math.Max(ymax, pt.y );
 							}
-							num++;
+							outlinePointsSeen++;
 							// A Start point opens a new polyline. The previous one is kept only if
 							// it has at least two points.
 							if( pd.Types[i] == (int)PathPointType.Start )
