@@ -210,11 +210,11 @@ namespace MiviTro.Professional.Dialogs
       // step.
       Document.UndoHistory.StoreUndoGroup(true);
 
-      frmPDFImport obj = MiviTro.Professional.Dialogs.VdrawDialogs.getDialogRes(typeof(frmPDFImport), Document) as frmPDFImport;
-      obj.InitializeForm(Document, Filename,ShowRotationScale);
+      frmPDFImport importDialog = MiviTro.Professional.Dialogs.VdrawDialogs.getDialogRes(typeof(frmPDFImport), Document) as frmPDFImport;
+      importDialog.InitializeForm(Document, Filename,ShowRotationScale);
 
-      obj.StartPosition = FormStartPosition.CenterScreen;
-      DialogResult res = MiviTro.Professional.Dialogs.VdrawDialogs.ShowDialog(obj, Document, Document.ActiveActionControl);
+      importDialog.StartPosition = FormStartPosition.CenterScreen;
+      DialogResult res = MiviTro.Professional.Dialogs.VdrawDialogs.ShowDialog(importDialog, Document, Document.ActiveActionControl);
 
       // From here on the out values fall back to scale 1.0 and rotation 0.0, whatever the result.
       SelectedPageBlockName = "";
@@ -225,7 +225,7 @@ namespace MiviTro.Professional.Dialogs
       {
         try
         {
-          SelectedRotation = obj.mDlgPDFImportProperties.Rotation;
+          SelectedRotation = importDialog.mDlgPDFImportProperties.Rotation;
         }
         catch
         {
@@ -233,7 +233,7 @@ namespace MiviTro.Professional.Dialogs
         }
         try
         {
-          SelectedScale = obj.mDlgPDFImportProperties.Scale;
+          SelectedScale = importDialog.mDlgPDFImportProperties.Scale;
         }
         catch
         {
@@ -242,17 +242,17 @@ namespace MiviTro.Professional.Dialogs
 
         // Only the Import button sets OK, and only when a page is selected. MultiSelect is off, so
         // this is the single chosen page.
-        int pageindex = obj.lstPages.SelectedIndices[0];
+        int pageindex = importDialog.lstPages.SelectedIndices[0];
         // Page number is 1-based and the middle word is localized, e.g. "plan.pdf" at index 2
         // gives "plan_<Page>_3".
-        SelectedPageBlockName = vdGlobals.GetFileNameWithoutExtension(obj.PDFfilename) + "_" + GlobalizedDictionary.Dictionary["Page"] + "_" + (pageindex + 1).ToString();
+        SelectedPageBlockName = vdGlobals.GetFileNameWithoutExtension(importDialog.PDFfilename) + "_" + GlobalizedDictionary.Dictionary["Page"] + "_" + (pageindex + 1).ToString();
 
         // The flag comes from the document, which the grid's ImportFlags edits directly. It
         // chooses between an underlay image block and a block built from the page's drawing.
         if ((Document.FileProperties.PDFImportProperties & vdFileProperties.PDFImportPropertiesFlags.AsUnderlayImage)!=0)
         {
           // The image definition name uses the 0-based index, e.g. "plan_2" for the third page.
-          vdImageDef imgDef = Document.Images.Add(System.IO.Path.GetFileNameWithoutExtension(obj.PDFfilename) + "_" + pageindex.ToString(), obj.PDFfilename);
+          vdImageDef imgDef = Document.Images.Add(System.IO.Path.GetFileNameWithoutExtension(importDialog.PDFfilename) + "_" + pageindex.ToString(), importDialog.PDFfilename);
           imgDef.ActiveFrame = pageindex;
           imgDef.Transparency = Color.White;
           vdImage img = new vdImage(Document, imgDef, new MiviTro.Geometry.gPoint(), 1.0, 0.0);
@@ -260,10 +260,10 @@ namespace MiviTro.Professional.Dialogs
           // Uses the PDF page size as the image scale when one is known, else 1.0.
           img.ImageScale = imgDef.PDFImageSize != null ? imgDef.PDFImageSize.x : 1.0;
           vdBlock block = new vdBlock();
-          block.SetUnRegisterDocument(obj.mDoc);
+          block.SetUnRegisterDocument(importDialog.mDoc);
           block.Name = SelectedPageBlockName;
           block.Entities.AddItem(img);
-          obj.mDoc.Blocks.AddItem(block, true);
+          importDialog.mDoc.Blocks.AddItem(block, true);
         }
         else
         {
@@ -271,10 +271,10 @@ namespace MiviTro.Professional.Dialogs
           docComponent.Document.New();
           // Copies the import flags so the temporary document opens the page with the same
           // settings.
-          docComponent.Document.FileProperties.PDFImportProperties = obj.mDoc.FileProperties.PDFImportProperties;
+          docComponent.Document.FileProperties.PDFImportProperties = importDialog.mDoc.FileProperties.PDFImportProperties;
           docComponent.Document.InternalSetMeterProgress(Document.MeterProgress); // Internal call only when you need to share a vdDocument
-          openpdf(docComponent.Document, obj.PDFfilename, pageindex);
-          obj.mDoc.Blocks.AddFromDocument(SelectedPageBlockName, docComponent.Document, true);
+          openpdf(docComponent.Document, importDialog.PDFfilename, pageindex);
+          importDialog.mDoc.Blocks.AddFromDocument(SelectedPageBlockName, docComponent.Document, true);
           // The block has already been copied into the document, so the temporary one can go.
           docComponent.Dispose();
           docComponent = null;
