@@ -2283,7 +2283,7 @@ namespace MiviTro.Geometry
 			}
 			else
 			{
-				aa = Math.Atan((double)Math.Abs(dy) / Math.Abs(dx));
+				aa = Math.Atan(Math.Abs(dy) / Math.Abs(dx));
 				if (dy > 0 && dx < 0)
 					aa = Globals.PI - aa;
 				else if (dy < 0 && dx < 0)
