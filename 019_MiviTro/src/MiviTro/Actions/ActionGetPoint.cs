@@ -423,7 +423,7 @@ namespace MiviTro.Actions
 												double allowDiffAngle=0.0;
 												// A full turn in radians, passed by reference as the
 												// minimum extension angle for FixArcOsnapExtension.
-												double ArcExtensionDefaultMinAngle = 6.2831853071796;
+												double ArcExtensionDefaultMinAngle = Globals.VD_TWOPI;
                                                 var d = FixArcOsnapExtension(op, null, ref allowDiffAngle, ref ArcExtensionDefaultMinAngle);
                                                 IArcSegment arc = op.ObjectSnap as IArcSegment;
 												Matrix m1= arc.ECSMatrix.GetInvertion() * op.Object2World;
@@ -803,7 +803,7 @@ namespace MiviTro.Actions
 										else if (op.ObjectSnap is IArcSegment)//darkblue arc(extension)
 										{
 											double allowDiffAngle=0;
-											double ArcExtensionDefaultMinAngle=6.2831853071796;
+											double ArcExtensionDefaultMinAngle=Globals.VD_TWOPI;
 
                                             var d = FixArcOsnapExtension(op, null, ref allowDiffAngle, ref ArcExtensionDefaultMinAngle);
                                             IArcSegment arc = op.ObjectSnap as IArcSegment;

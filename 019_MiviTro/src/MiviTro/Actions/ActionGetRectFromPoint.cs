@@ -87,8 +87,8 @@ namespace MiviTro.Actions
             grPLine line = new grPLine();
             line.Points.Add(v2);
             line.Points.Add(dd1);
-            line.Points.Add(dd1.Polar(Render.SnapAngle + 1.5707963267948, v1.y));
-            line.Points.Add(v2.Polar(Render.SnapAngle + 1.5707963267948, v1.y));
+            line.Points.Add(dd1.Polar(Render.SnapAngle + Globals.HALF_PI, v1.y));
+            line.Points.Add(v2.Polar(Render.SnapAngle + Globals.HALF_PI, v1.y));
             line.Points.Add(v2);
 
             Render.PushPenstyle(Render.GlobalProperties.RubberBandColor, true);

@@ -293,7 +293,7 @@ namespace MiviTro.Actions
                 }
             }
             // Defaults to a 90 degree polar increment when no document supplies one.
-            Double angle = 1.5707963267948;
+            Double angle = Globals.HALF_PI;
             IHasDocument doc = action.Owner as IHasDocument;
 
             if (doc != null) angle = doc.DocProperties.PolarTrackAngle;
@@ -446,7 +446,7 @@ namespace MiviTro.Actions
                             // Midpoint of the gap outside the sweep; for a 90 degree arc it is at
                             // 225 degrees from the start, splitting the remaining 270 degrees
                             // evenly.
-                            double value_3 = value_1 + (6.2831853071796 - value_1) / 2;
+                            double value_3 = value_1 + (Globals.VD_TWOPI - value_1) / 2;
 
                             if (value_2 < value_3)
                             {
@@ -478,7 +478,7 @@ namespace MiviTro.Actions
                         gPoint pt3 = action.MouseLocation;
                         // A perpendicular through the mouse projects the cursor onto the guide
                         // ray.
-                        gPoint pt4 = pt3.Polar(distances[0].sangle + 1.5707963267948, 1);
+                        gPoint pt4 = pt3.Polar(distances[0].sangle + Globals.HALF_PI, 1);
 
                         if (action.IsOrthoPointFixed || action.IsPolarTrackOn)
                         {
@@ -630,7 +630,7 @@ namespace MiviTro.Actions
                     {
 
                         double sa = 0;
-                        double ea = 6.2831853071796;
+                        double ea = Globals.VD_TWOPI;
 
                         BaseAction.FixArcOsnapExtension(data.op1.op, data.intersection, ref sa, ref ea);
 
@@ -660,7 +660,7 @@ namespace MiviTro.Actions
                     if (data.op2.isArc)
                     {
                         double sa = 0;
-                        double ea = 6.2831853071796;
+                        double ea = Globals.VD_TWOPI;
 
                         BaseAction.FixArcOsnapExtension(data.op2.op, data.intersection, ref sa, ref ea);
 

@@ -442,7 +442,7 @@ namespace MiviTro.Professional.ActionUtilities
                             // coincide, the second test wins and gives 0.
                             if (point2.x == point3.x)
                             {
-                                Rotation = 1.5707963267948;
+                                Rotation = Globals.HALF_PI;
                                 AutoRotated = false;
                             }
                             if (point2.y == point3.y)
