@@ -40,7 +40,7 @@ namespace MiviTro.Geometry
         private static ApolloniusLine Perpendicular(ApolloniusLine l, gPoint p)
         {
             // A quarter turn, so the returned line is perpendicular through p with length 1.
-            var perpAngle = Globals.GetAngle(l.StartPoint, l.EndPoint) + 1.5707963267948;
+            var perpAngle = Globals.GetAngle(l.StartPoint, l.EndPoint) + Globals.HALF_PI;
             var thirdPoint = p.Polar(perpAngle, 1.0);
             return new ApolloniusLine(p, thirdPoint);
         }
@@ -388,7 +388,7 @@ namespace MiviTro.Geometry
             if (Globals.IntersectionLL2D(l1.StartPoint, l1.EndPoint, l2.StartPoint, l2.EndPoint, x) != 0)
             {
                 Bisector1 = bisector(l1, l2);
-                Bisector3 = Rotate(Bisector1, 1.5707963267948, x);
+                Bisector3 = Rotate(Bisector1, Globals.HALF_PI, x);
             }
             else x = null;
 
@@ -398,12 +398,12 @@ namespace MiviTro.Geometry
                 if (Bisector1 == null)
                 {
                     Bisector1 = bisector(l3, l2);
-                    Bisector3 = Rotate(Bisector1, 1.5707963267948, y);
+                    Bisector3 = Rotate(Bisector1, Globals.HALF_PI, y);
                 }
                 else
                 {
                     Bisector2 = bisector(l3, l2);
-                    Bisector4 = Rotate(Bisector2, 1.5707963267948, y);
+                    Bisector4 = Rotate(Bisector2, Globals.HALF_PI, y);
                 }
             }
             else y = null;
@@ -415,12 +415,12 @@ namespace MiviTro.Geometry
                 if (Bisector1 == null)
                 {
                     Bisector1 = bisector(l3, l1);
-                    Bisector3 = Rotate(Bisector1, 1.5707963267948, z);
+                    Bisector3 = Rotate(Bisector1, Globals.HALF_PI, z);
                 }
                 else
                 {
                     Bisector2 = bisector(l3, l1);
-                    Bisector4 = Rotate(Bisector2, 1.5707963267948, z);
+                    Bisector4 = Rotate(Bisector2, Globals.HALF_PI, z);
                 }
             }
             else z = null;
@@ -690,8 +690,8 @@ namespace MiviTro.Geometry
             var mid2 = gPoint.MidPoint(B, C);
 
             var p1 = new gPoint();
-            double ang1 = Globals.GetAngle(A, B) + 1.5707963267948;
-            double ang2 = Globals.GetAngle(B, C) + 1.5707963267948;
+            double ang1 = Globals.GetAngle(A, B) + Globals.HALF_PI;
+            double ang2 = Globals.GetAngle(B, C) + Globals.HALF_PI;
             Globals.IntersectionLL2D(mid1, mid1.Polar(ang1, 1), mid2, mid2.Polar(ang2, 1), p1);
             return new ApolloniusCircle(p1, p1.Distance2D(A));
         }

@@ -648,9 +648,9 @@ namespace MiviTro.Geometry
 					if (!Globals.AreEqual(Area, 0, Globals.DefaultLinearEquality))
 					{
 						if (dStartTangent == null)
-							dStartTangent = new Vector(Globals.GetAngle(CenA, cFittingPoints[0]) + 1.5707963267949 - 3.1415926535898 * ((Area > 0) ? 1 : 0));
+							dStartTangent = new Vector(Globals.GetAngle(CenA, cFittingPoints[0]) + 1.5707963267949 - Globals.PI * ((Area > 0) ? 1 : 0));
 						if (dEndTangent == null)
-							dEndTangent = new Vector(Globals.GetAngle(CenA, cFittingPoints[0]) + 1.5707963267949 - 3.1415926535898 * ((Area > 0) ? 1 : 0));
+							dEndTangent = new Vector(Globals.GetAngle(CenA, cFittingPoints[0]) + 1.5707963267949 - Globals.PI * ((Area > 0) ? 1 : 0));
 					}
 				}
 			}

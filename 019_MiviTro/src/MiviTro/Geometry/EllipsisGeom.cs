@@ -398,7 +398,7 @@ namespace MiviTro.Geometry
 			Vector radial = new Vector();
 			radial.CalculateFrom2Points(new gPoint(x, y), osnap);
 			double angle = Globals.FixAngle(tangentDirection.Angle2DDirection() - radial.Angle2DDirection());
-			return Globals.AreEqualAngle(angle, 1.5707963267948) || Globals.AreEqualAngle(angle, 4.7123889803844);
+			return Globals.AreEqualAngle(angle, Globals.HALF_PI) || Globals.AreEqualAngle(angle, Globals.VD_270PI);
 		}
 
 		/// <summary>
@@ -900,7 +900,7 @@ namespace MiviTro.Geometry
 				double dx = (cx2 - cx1) * cos + (cy2 - cy1) * sin;
 				double dy = (cx1 - cx2) * sin + (cy2 - cy1) * cos;
 				double dRot = rot2 - rot1;
-				if (Math.Abs(dRot) > 6.2831853071796)
+				if (Math.Abs(dRot) > Globals.VD_TWOPI)
 				{
 					dRot = Globals.FixAngle(dRot);
 				}

@@ -635,8 +635,8 @@ namespace MiviTro.Geometry
 				// reflecting turns it into a bearing clockwise from north in degrees.
 				double angle= Spherical_Conversion.GetAngle(ell,gps1,gps2);
 				double dist=Spherical_Conversion.Distance(ell,gps1,gps2);
-				angle-=1.5707963267948;
-				angle=Globals.FixAngle(6.2831853071796-angle);
+				angle-=Globals.HALF_PI;
+				angle=Globals.FixAngle(Globals.VD_TWOPI-angle);
 				angle=Globals.RadiansToDegrees(angle);
 				return(new Vector(dist,angle,0));
 			}
@@ -933,8 +933,8 @@ namespace MiviTro.Geometry
 
 				// Atan2 returns a bearing clockwise from north; these steps turn it into a
 				// counter-clockwise angle from east normalised to 0..2pi.
-				theta=1.5707963267948-theta;//convert to ccw angle
-				theta=theta-6.2831853071796;//convert to cw angle
+				theta=Globals.HALF_PI-theta;//convert to ccw angle
+				theta=theta-Globals.VD_TWOPI;//convert to cw angle
 				theta=Globals.FixAngle(theta);//convert to ccw angle between 0 deg to 359 deg.
 
 				return(theta);

@@ -133,10 +133,10 @@ namespace MiviTro.Geometry
                 double aa = _mat.Ydir.Angle2DDirection();
                 // A Y axis that is not at 90° or 270° after the Z rotation is removed means shear;
                 // only ShearX is ever set and ShearY stays 0.
-                if (!Globals.AreEqual(Globals.FixAngle(aa), 1.5707963267948, Globals.DefaultLinearEquality) &&
-                    !Globals.AreEqual(Globals.FixAngle(aa), 4.7123889803844, Globals.DefaultLinearEquality))
+                if (!Globals.AreEqual(Globals.FixAngle(aa), Globals.HALF_PI, Globals.DefaultLinearEquality) &&
+                    !Globals.AreEqual(Globals.FixAngle(aa), Globals.VD_270PI, Globals.DefaultLinearEquality))
                 {
-                    mShearX = 1.5707963267948 - aa;
+                    mShearX = Globals.HALF_PI - aa;
                     _mat.Shear(-mShearX, -mShearY);
                 }
                 // Scales are read from the diagonal once rotation and shear are removed, so a

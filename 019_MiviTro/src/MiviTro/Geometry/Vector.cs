@@ -179,9 +179,9 @@ namespace MiviTro.Geometry
 			if (Globals.AreEqual(v.x, 0.0, Globals.DefaultLinearEquality))
 			{
 				if (v.y > 0)
-					ang = 1.5707963267948;
+					ang = Globals.HALF_PI;
 				else
-					ang = 4.7123889803844;
+					ang = Globals.VD_270PI;
 			}
 			else
 				if (Globals.AreEqual(v.y, 0.0, Globals.DefaultLinearEquality))
@@ -189,17 +189,17 @@ namespace MiviTro.Geometry
 				if (v.x > 0)
 					ang = 0.0;
 				else
-					ang = 3.1415926535898;
+					ang = Globals.PI;
 			}
 			else
 			{
 				ang = Math.Atan(Math.Abs(v.y) / Math.Abs(v.x));
 				if (v.y > 0 && v.x < 0)
-					ang = 3.1415926535898 - ang;
+					ang = Globals.PI - ang;
 				else if (v.y < 0 && v.x < 0)
-					ang = 3.1415926535898 + ang;
+					ang = Globals.PI + ang;
 				else if (v.y < 0 && v.x > 0)
-					ang = 2 * 3.1415926535898 - ang;
+					ang = 2 * Globals.PI - ang;
 			}
 
 			return ang;
@@ -415,7 +415,7 @@ namespace MiviTro.Geometry
 				angledif += 2 * Math.PI;
 			if (!Globals.AreEqual(angledif, Math.PI / 2, Globals.DefaultLinearEquality))
 			{
-				scale = Math.Abs(1 / Math.Sin(angledif - 1.5707963267948));
+				scale = Math.Abs(1 / Math.Sin(angledif - Globals.HALF_PI));
 			}
 			mat.ScaleMatrix(scale, 1, 1);
 			mat.ApplyECS2WCS(v);
@@ -528,7 +528,7 @@ namespace MiviTro.Geometry
 				angledif += 2 * Math.PI;
 			if (!Globals.AreEqual(angledif, Math.PI / 2, Globals.DefaultLinearEquality))
 			{
-				scale = Math.Abs(1 / Math.Sin(angledif - 1.5707963267948));
+				scale = Math.Abs(1 / Math.Sin(angledif - Globals.HALF_PI));
 			}
 
 			return scale;

@@ -256,7 +256,7 @@ namespace MiviTro.Geometry.Extras
             // A rotation of about pi/2 about Z. fixUpdown clips only against horizontal lines, so
             // the X limits are applied by rotating the points, clipping, and rotating back with
             // the inverse matrix.
-            mat.RotateZMatrix(1.5707963267948);
+            mat.RotateZMatrix(Globals.HALF_PI);
             Matrix mat1 = mat.GetInvertion();
 
             //Existing polygon
@@ -626,7 +626,7 @@ namespace MiviTro.Geometry.Extras
                         ref double y,
                         ref double z)
         {
-	        VdPointbuf tmp = ptbufpolar( point, ptbufangle( p1, p2) + 1.5707963267948, 1);
+	        VdPointbuf tmp = ptbufpolar( point, ptbufangle( p1, p2) + Globals.HALF_PI, 1);
 	        VdPointbuf inter = ptbufinters(point,tmp,p1,p2,2);
 	        ptbuffree(ref tmp);
 

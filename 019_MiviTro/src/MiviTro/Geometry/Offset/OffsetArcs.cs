@@ -205,7 +205,7 @@ namespace MiviTro.Geometry.Offset
                 // Turns the segment direction to a perpendicular on the side given by the sign of
                 // the distance. Each end then moves along it by its own distance, which makes a
                 // tapered offset when sdist and edist differ.
-                n = Globals.FixAngle(n + dir * 1.5707963267948);
+                n = Globals.FixAngle(n + dir * Globals.HALF_PI);
                 p1 = gPoint.Polar(p1, n, Math.Abs(sdist));
                 p2 = gPoint.Polar(p2, n, Math.Abs(edist));
             }
@@ -300,12 +300,12 @@ namespace MiviTro.Geometry.Offset
             {
                 // The tangent is the radius direction turned a right angle. bulgeDir sets which
                 // way it turns, and the turn is reversed at the end.
-                get { return new Vector(Globals.GetAngle(center, startPoint) + (1.5707963267948 * bulgeDir)); }
+                get { return new Vector(Globals.GetAngle(center, startPoint) + (Globals.HALF_PI * bulgeDir)); }
             }
 
             public Vector endDir
             {
-                get { return new Vector(Globals.GetAngle(center, endPoint) + (1.5707963267948 * bulgeDir * -1.0)); }
+                get { return new Vector(Globals.GetAngle(center, endPoint) + (Globals.HALF_PI * bulgeDir * -1.0)); }
             }
 
             /// <summary>
