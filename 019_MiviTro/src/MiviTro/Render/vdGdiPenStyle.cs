@@ -211,7 +211,7 @@ namespace MiviTro.Render
             {
                 if (render.GlobalProperties != null && !render.GlobalProperties.LineWeightDisplay && !render.IsPrinting) return 0f;
                 // hundredths of a millimetre to pixels at the render resolution
-                return (float)(mWidth / 100.0 / 25.4 * render.DpiY * render.PrintPreviewScaleOverAll);
+                return (float)(mWidth / 100.0 / Globals.INCH_MM * render.DpiY * render.PrintPreviewScaleOverAll);
             }
             double ps = render.PixelSize;
             if (ps <= 0.0) return 0f;

@@ -49,7 +49,7 @@ namespace MiviTro.Professional.ActionUtility
 
             this.mBreakFigure = this.mOriginalFigure.Clone(this.mlayout.Document) as vdCurve;
             this.mBreakFigure.Break(this.mFirstpt, this.mSecondpt, out NewFig);
-            double sz = (this.mOriginalFigure.GetRenderPenStyle(this.Render).GetPixelWidth(this.Render) / this.Render.DpiY) * 25.4 * 100 + 150;
+            double sz = (this.mOriginalFigure.GetRenderPenStyle(this.Render).GetPixelWidth(this.Render) / this.Render.DpiY) * Globals.INCH_MM * 100 + 150;
             vdGdiPenStyle pen = new vdGdiPenStyle(this.mOriginalFigure.PenColor.AsSystemColor(), 255);
             pen.SetLwWidth(sz);
             this.Render.LockPenStyle = pen;

@@ -158,7 +158,7 @@ namespace MiviTro.Professional.ActionUtility
             }
             // Preview width is the figure's pixel width converted to hundredths of a millimetre
             // plus 150, e.g. 2 px at 96 dpi gives about 53 + 150 = 203.
-            double sz = (this.mTrimFigure.GetRenderPenStyle(this.Render).GetPixelWidth(this.Render) / this.Render.DpiY) * 25.4 * 100 + 150;
+            double sz = (this.mTrimFigure.GetRenderPenStyle(this.Render).GetPixelWidth(this.Render) / this.Render.DpiY) * Globals.INCH_MM * 100 + 150;
             vdGdiPenStyle pen = new vdGdiPenStyle(System.Drawing.Color.Red, 100);
             pen.SetLwWidth(sz);
             this.Render.LockPenStyle = pen;

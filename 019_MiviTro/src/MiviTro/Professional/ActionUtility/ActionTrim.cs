@@ -59,7 +59,7 @@ namespace MiviTro.Professional.ActionUtility
                 this.Render.PopPenstyle();
                 return;
             }
-            double sz = (fig.GetRenderPenStyle(this.Render).GetPixelWidth(this.Render) / this.Render.DpiY) * 25.4 * 100 + 150;
+            double sz = (fig.GetRenderPenStyle(this.Render).GetPixelWidth(this.Render) / this.Render.DpiY) * Globals.INCH_MM * 100 + 150;
             vdGdiPenStyle pen = new vdGdiPenStyle(Color.Green, 255);
             pen.SetLwWidth(sz);
             this.Render.LockPenStyle = pen;
