@@ -254,7 +254,7 @@ namespace MiviTro.Geometry
 		{
 			if (str == null)
 				return;
-			string[] t = ((string)str).Split(new char[] { ',' });
+			string[] t = str.Split(new char[] { ',' });
 			if (t.Length > 0)
 				x = double.Parse(t[0], MiviTro.Serialize.Activator.GetNumberFormat());
 			if (t.Length > 1)
@@ -333,9 +333,9 @@ namespace MiviTro.Geometry
 		{
 			// Uses the same tolerance for the coordinates and the bulge.
 			return pt != (Vertex)null &&
-				Globals.AreEqual((double)x, (double)pt.x, Equality) &&
-				Globals.AreEqual((double)y, (double)pt.y, Equality) &&
-				Globals.AreEqual((double)z, (double)pt.z, Equality) &&
+				Globals.AreEqual(x, pt.x, Equality) &&
+				Globals.AreEqual(y, pt.y, Equality) &&
+				Globals.AreEqual(z, pt.z, Equality) &&
 				Globals.AreEqual(m_Bulge, pt.Bulge, Equality);
 		}
 
@@ -346,9 +346,9 @@ namespace MiviTro.Geometry
 		internal bool AreEqual(Vertex pt, int decimalprecision)
 		{
 			return pt != (Vertex)null &&
-				Math.Round((double)x, decimalprecision) == Math.Round((double)pt.x, decimalprecision) &&
-				Math.Round((double)y, decimalprecision) == Math.Round((double)pt.y, decimalprecision) &&
-				Math.Round((double)z, decimalprecision) == Math.Round((double)pt.z, decimalprecision) &&
+				Math.Round(x, decimalprecision) == Math.Round(pt.x, decimalprecision) &&
+				Math.Round(y, decimalprecision) == Math.Round(pt.y, decimalprecision) &&
+				Math.Round(z, decimalprecision) == Math.Round(pt.z, decimalprecision) &&
 				Math.Round(m_Bulge, decimalprecision) == Math.Round(pt.m_Bulge, decimalprecision);
 		}
 
