@@ -37,7 +37,7 @@ namespace MiviTro.Render.DrawData
             double nx, double ny, double nz, double tx, double ty, double tz,
             byte edgeflag)
         {
-            uint m1 = (uint)items * 3;
+            uint m1 = items * 3;
             Vertexes[m1] = x;
             Vertexes[m1 + 1] = y;
             Vertexes[m1 + 2] = z;
@@ -50,7 +50,7 @@ namespace MiviTro.Render.DrawData
             Texcoords[m1 + 1] = ty;
             Texcoords[m1 + 2] = tz;
 
-            m1 = (uint)items * 4;
+            m1 = items * 4;
             Colors[m1] = r;
             Colors[m1 + 1] = g;
             Colors[m1 + 2] = b;
