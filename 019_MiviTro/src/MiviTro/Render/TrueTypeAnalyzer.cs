@@ -355,7 +355,7 @@ namespace MiviTro.Render
 							// The normal takes the sign of the contour's area, so contours of
 							// opposite winding face opposite ways along Z.
 							vnormal=vnormal*(area>0 ? 1.0 : -1.0);
-							current=vdgl.ElementInit(vdrawGlContext ,(vdglTypes.FLAG_ELEMENT)((int)ef|(int)vdglTypes.FLAG_ELEMENT.TEXT_BOUND) ,-1);
+							current=vdgl.ElementInit(vdrawGlContext ,(vdglTypes.FLAG_ELEMENT)(ef|(int)vdglTypes.FLAG_ELEMENT.TEXT_BOUND) ,-1);
 							vdgl.ElementSetNormal(vdrawGlContext , current , vnormal.x , vnormal.y , vnormal.z );
 							
 							for(int j=0;j<prim.Count;j++)
@@ -369,7 +369,7 @@ namespace MiviTro.Render
 					}
 					et=vdglTypes.FLAG_ELEMENT.TEXT_BOUND_FILL;
 				}
-				current=vdgl.ElementInit(vdrawGlContext ,(vdglTypes.FLAG_ELEMENT)((int)ef|(int)et),-1);
+				current=vdgl.ElementInit(vdrawGlContext ,(vdglTypes.FLAG_ELEMENT)(ef|(int)et),-1);
 				
 				foreach (gPoints prim in glyphlines)
 				{
