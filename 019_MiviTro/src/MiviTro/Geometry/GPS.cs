@@ -845,7 +845,7 @@ namespace MiviTro.Geometry
 				double ecc2 = eccent / (1 - eccent);
 				double M = yutm / 0.9996 / (axis * (1 - eccent / 4 - 3 * eccent * eccent / 64 - 5 * eccent * eccent * eccent / 256));
 				double u1 = M + (3 * eccPrimeSquared / 2 - 27 * eccPrimeSquared * eccPrimeSquared * eccPrimeSquared / 32) * Math.Sin(2 * M) + (21 * eccPrimeSquared * eccPrimeSquared / 16 - 55 * eccPrimeSquared * eccPrimeSquared * eccPrimeSquared * eccPrimeSquared / 32) * Math.Sin(4 * M) + (151 * eccPrimeSquared * eccPrimeSquared * eccPrimeSquared / 96) * Math.Sin(6 * M);
-				double R1 = axis / Math.Sqrt((double)(1 - eccent * Math.Sin(u1) * Math.Sin(u1)));
+				double R1 = axis / Math.Sqrt(1 - eccent * Math.Sin(u1) * Math.Sin(u1));
 				double T1 = Math.Tan(u1) * Math.Tan(u1);
 				double C1 = ecc2 * Math.Cos(u1) * Math.Cos(u1);
 				

@@ -22,8 +22,8 @@ namespace MiviTro.Geometry
 			for (int i = 1,nn=nSegments-1; i < nn; i++)
 			{
 				double t = (double) i/nSegments;
-				x=(double) (((pA.x-2*pB.x+pC.x)*t*t)+(2*pB.x-2*pA.x)*t+pA.x);
-				y=(double) (((pA.y-2*pB.y+pC.y)*t*t)+(2*pB.y-2*pA.y)*t+pA.y);
+				x=(((pA.x-2*pB.x+pC.x)*t*t)+(2*pB.x-2*pA.x)*t+pA.x);
+				y=(((pA.y-2*pB.y+pC.y)*t*t)+(2*pB.y-2*pA.y)*t+pA.y);
 				pts.Add(new gPoint(x,y,z));
 			}
 			pts.Add(new gPoint(pC));
