@@ -551,7 +551,7 @@ namespace MiviTro.Professional.ActionUtilities
 				Document.UndoHistory.PopEnable();
 
 			if (addToEntitiesCollection && ent != null)
-				ent.AddHistoryEx("Deleted", (bool)true);
+				ent.AddHistoryEx("Deleted", true);
 
 			return ent;
 		}
