@@ -104,21 +104,21 @@ namespace MiviTro.Professional.ActionUtilities
                 double[] dblPnt = insertionpoint as double[];
                 ptInsPnt = new gPoint(dblPnt[0], dblPnt[1], dblPnt[2]);
             }
-            bool cmdInsert = this.CmdInsert(name, ptInsPnt, objx, objy, objz, rotation);
-            if (cmdInsert)
+            bool blockInserted = this.CmdInsert(name, ptInsPnt, objx, objy, objz, rotation);
+            if (blockInserted)
             {
                 if (this.Document != null)
                 {
                     this.Document.RaiseActionEnd("CmdInsertBlockDialog");
-                    return cmdInsert;
+                    return blockInserted;
                 }
-                return cmdInsert;
+                return blockInserted;
             }
             if (this.Document != null)
             {
                 this.Document.RaiseActionError("CmdInsertBlockDialog");
             }
-            return cmdInsert;
+            return blockInserted;
         }
 
         /// <summary>
@@ -140,7 +140,7 @@ namespace MiviTro.Professional.ActionUtilities
             if (((this.Document != null) && this.Document.RaiseActionStart("CmdCone"))) {
                 return false;
             }
-            gPoint point1;
+            gPoint coneCenter;
             double coneBaseRadius = 0;
             double coneTopRadius = 0;
             double coneHeight = 0;
@@ -149,28 +149,28 @@ namespace MiviTro.Professional.ActionUtilities
             // asked for interactively. The others are used as given.
             if (IsObjectUser(CenterPoint)) {
                 Prompt("Center Point:");
-                StatusCode code1 = this.Document.ActionUtility.getUserPoint(out point1);
+                StatusCode centerStatus = this.Document.ActionUtility.getUserPoint(out coneCenter);
                 Prompt(null);
-                if (code1 != StatusCode.Success) {
+                if (centerStatus != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdCone");
                 }
             }
             else {
                 // An argument that is not a gPoint becomes null here.
-                point1 = CenterPoint as gPoint;
+                coneCenter = CenterPoint as gPoint;
             }
             if (IsObjectUser(BaseRadius)) {
                 Prompt("Base Radius:");
                 // The radius is picked with a rubber-band circle around the centre. The action's
                 // Value is read as that radius.
-                ActionCircle action1 = new ActionCircle(point1, this.Document.ActiveLayOut);
-                this.Document.ActionAdd(action1);
-                StatusCode code2 = this.Document.ActionWaitToFinish(action1);
+                ActionCircle baseRadiusPick = new ActionCircle(coneCenter, this.Document.ActiveLayOut);
+                this.Document.ActionAdd(baseRadiusPick);
+                StatusCode baseRadiusStatus = this.Document.ActionWaitToFinish(baseRadiusPick);
                 Prompt(null);
-                if (code2 != StatusCode.Success) {
+                if (baseRadiusStatus != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdCone");
                 }
-                coneBaseRadius = (double)action1.Value;
+                coneBaseRadius = (double)baseRadiusPick.Value;
             }
             else {
                 // This is an unboxing cast. Only a boxed double works; a boxed int throws
@@ -179,14 +179,14 @@ namespace MiviTro.Professional.ActionUtilities
             }
             if (IsObjectUser(TopRadius)) {
                 Prompt("Top Radius:");
-                ActionCircle action2 = new ActionCircle(point1, this.Document.ActiveLayOut);
-                this.Document.ActionAdd(action2);
-                StatusCode code3 = this.Document.ActionWaitToFinish(action2);
+                ActionCircle topRadiusPick = new ActionCircle(coneCenter, this.Document.ActiveLayOut);
+                this.Document.ActionAdd(topRadiusPick);
+                StatusCode topRadiusStatus = this.Document.ActionWaitToFinish(topRadiusPick);
                 Prompt(null);
-                if (code3 != StatusCode.Success) {
+                if (topRadiusStatus != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdCone");
                 }
-                coneTopRadius = (double)action2.Value;
+                coneTopRadius = (double)topRadiusPick.Value;
             }
             else {
                 coneTopRadius = (double)TopRadius;
@@ -195,7 +195,7 @@ namespace MiviTro.Professional.ActionUtilities
                 Prompt("Height:");
                 // getUserDist returns something other than a double when the user cancels, and
                 // that counts as failure.
-                object userDistance = this.Document.ActionUtility.getUserDist(point1);
+                object userDistance = this.Document.ActionUtility.getUserDist(coneCenter);
                 Prompt(null);
                 if (!(userDistance is double)) {
                     return this.RaiseErrorAndFail("CmdCone");
@@ -207,9 +207,9 @@ namespace MiviTro.Professional.ActionUtilities
             }
             if (IsObjectUser(NumSegments)) {
                 Prompt("Number Of Segments:");
-                StatusCode code4 = this.Document.ActionUtility.getUserInt(out segmentCount);
+                StatusCode segmentCountStatus = this.Document.ActionUtility.getUserInt(out segmentCount);
                 Prompt(null);
-                if (code4 != StatusCode.Success) {
+                if (segmentCountStatus != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdCone");
                 }
             }
@@ -217,23 +217,23 @@ namespace MiviTro.Professional.ActionUtilities
                 // This is an unboxing cast, so the value must be a boxed int.
                 segmentCount = (int)NumSegments;
             }
-            vdPolyface face1 = new vdPolyface();
+            vdPolyface conePolyface = new vdPolyface();
             // Undo recording is off while the cone is built and transformed, so those steps are
             // not stored one by one. It is re-enabled before AddItem, so only the addition lands
             // in the undo history.
             this.Document.UndoHistory.PushEnable(false);
-            face1.SetUnRegisterDocument(this.Document);
-            face1.CreateCone(point1, coneBaseRadius, coneTopRadius, coneHeight, segmentCount);
-            face1.setDocumentDefaults();
+            conePolyface.SetUnRegisterDocument(this.Document);
+            conePolyface.CreateCone(coneCenter, coneBaseRadius, coneTopRadius, coneHeight, segmentCount);
+            conePolyface.setDocumentDefaults();
             // An identity matrix times User2WorldMatrix: the cone is built around a point in user
             // coordinates and then moved into world coordinates.
-            Matrix matrix1 = new Matrix();
-            matrix1.Multiply(this.Document.User2WorldMatrix);
-            face1.Transformby(matrix1);
+            Matrix coneUserToWorld = new Matrix();
+            coneUserToWorld.Multiply(this.Document.User2WorldMatrix);
+            conePolyface.Transformby(coneUserToWorld);
             this.Document.UndoHistory.PopEnable();
-            this.Document.ActionLayout.Entities.AddItem(face1);
+            this.Document.ActionLayout.Entities.AddItem(conePolyface);
             // The cone is drawn on screen at once. CmdSphere instead invalidates its new figure.
-            this.Document.ActionDrawFigure(face1);
+            this.Document.ActionDrawFigure(conePolyface);
             if (this.Document != null) {
                 this.Document.RaiseActionEnd("CmdCone");
             }
@@ -254,40 +254,40 @@ namespace MiviTro.Professional.ActionUtilities
             if (((this.Document != null) && this.Document.RaiseActionStart("CmdSphere"))) {
                 return false;
             }
-            gPoint point1;
+            gPoint sphereCenter;
             double sphereRadius = 0;
             int verticalSegmentCount = 0;
             int horizontalSegmentCount = 0;
             if (IsObjectUser(Center)) {
                 Prompt("Center Point:");
-                StatusCode code1 = this.Document.ActionUtility.getUserPoint(out point1);
+                StatusCode sphereCenterStatus = this.Document.ActionUtility.getUserPoint(out sphereCenter);
                 Prompt(null);
-                if (code1 != StatusCode.Success) {
+                if (sphereCenterStatus != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdSphere");
                 }
             }
             else {
-                point1 = Center as gPoint;
+                sphereCenter = Center as gPoint;
             }
             if (IsObjectUser(Radius)) {
                 Prompt("Radius:");
-                ActionCircle action1 = new ActionCircle(point1, this.Document.ActiveLayOut);
-                this.Document.ActionAdd(action1);
-                StatusCode code2 = this.Document.ActionWaitToFinish(action1);
+                ActionCircle sphereRadiusPick = new ActionCircle(sphereCenter, this.Document.ActiveLayOut);
+                this.Document.ActionAdd(sphereRadiusPick);
+                StatusCode sphereRadiusStatus = this.Document.ActionWaitToFinish(sphereRadiusPick);
                 Prompt(null);
-                if (code2 != StatusCode.Success) {
+                if (sphereRadiusStatus != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdSphere");
                 }
-                sphereRadius = (double)action1.Value;
+                sphereRadius = (double)sphereRadiusPick.Value;
             }
             else {
                 sphereRadius = (double)Radius;
             }
             if (IsObjectUser(longitudinalsegs)) {
                 Prompt("Number Of Vertical Segments:");
-                StatusCode code3 = this.Document.ActionUtility.getUserInt(out verticalSegmentCount);
+                StatusCode verticalSegmentsStatus = this.Document.ActionUtility.getUserInt(out verticalSegmentCount);
                 Prompt(null);
-                if (code3 != StatusCode.Success) {
+                if (verticalSegmentsStatus != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdSphere");
                 }
             }
@@ -296,9 +296,9 @@ namespace MiviTro.Professional.ActionUtilities
             }
             if (IsObjectUser(latitudinalsegs)) {
                 Prompt("Number Of Horizontal Segments:");
-                StatusCode code4 = this.Document.ActionUtility.getUserInt(out horizontalSegmentCount);
+                StatusCode horizontalSegmentsStatus = this.Document.ActionUtility.getUserInt(out horizontalSegmentCount);
                 Prompt(null);
-                if (code4 != StatusCode.Success) {
+                if (horizontalSegmentsStatus != StatusCode.Success) {
                     return this.RaiseErrorAndFail("CmdSphere");
                 }
             }
@@ -310,11 +310,11 @@ namespace MiviTro.Professional.ActionUtilities
             // below is recorded.
             this.Document.UndoHistory.PushEnable(false);
             item.SetUnRegisterDocument(this.Document);
-            item.CreateSphere(point1, sphereRadius, verticalSegmentCount, horizontalSegmentCount);
+            item.CreateSphere(sphereCenter, sphereRadius, verticalSegmentCount, horizontalSegmentCount);
             item.setDocumentDefaults();
-            Matrix matrix1 = new Matrix();
-            matrix1.Multiply(this.Document.User2WorldMatrix);
-            item.Transformby(matrix1);
+            Matrix sphereUserToWorld = new Matrix();
+            sphereUserToWorld.Multiply(this.Document.User2WorldMatrix);
+            item.Transformby(sphereUserToWorld);
             this.Document.UndoHistory.PopEnable();
             this.Document.ActionLayout.Entities.AddItem(item);
             item.Invalidate();
@@ -363,27 +363,27 @@ namespace MiviTro.Professional.ActionUtilities
                 // The block takes its name from the file name without folder or extension, e.g.
                 // "C:\\x\\plan.dwg" gives "plan".
                 string xrefBlockName = MiviTro.Professional.Utilities.vdGlobals.GetFileNameWithoutExtension(XrefName);
-                vdBlock block1 = this.Document.Blocks.FindName(xrefBlockName);
+                vdBlock xrefBlock = this.Document.Blocks.FindName(xrefBlockName);
                 // An ordinary block with that name blocks the attach. A deleted one is revived and
                 // reused; a live one makes the method throw.
-                if (((null != block1) && !(block1.IsXref))) {
-                    if (block1.Deleted) {
-                        block1.Deleted = false;
+                if (((null != xrefBlock) && !(xrefBlock.IsXref))) {
+                    if (xrefBlock.Deleted) {
+                        xrefBlock.Deleted = false;
                     }
                     else {
                         this.Document.UndoHistory.StoreUndoGroup(false, "XREF");
                         throw new vdGeneralException("Cannot attach , Blockname present.");
                     }
                 }
-                if ((null == block1)) {
-                    block1 = this.Document.Blocks.Add(xrefBlockName);
+                if ((null == xrefBlock)) {
+                    xrefBlock = this.Document.Blocks.Add(xrefBlockName);
                 }
-                block1.ExternalReferencePath = XrefName;
-                block1.Deleted = false;
-                if ((null != block1.ExternalReference)) {
+                xrefBlock.ExternalReferencePath = XrefName;
+                xrefBlock.Deleted = false;
+                if ((null != xrefBlock.ExternalReference)) {
                     // The block origin follows the base point of the referenced drawing once it
                     // has loaded.
-                    block1.Origin = block1.ExternalReference.BasePoint;
+                    xrefBlock.Origin = xrefBlock.ExternalReference.BasePoint;
                 }
                 object xrefScaleX = "user";
                 object xrefScaleY = "user";
@@ -393,20 +393,20 @@ namespace MiviTro.Professional.ActionUtilities
                 if ((Scales is double[])) {
                     xrefScaleX = ((double[])Scales)[0];
                     xrefScaleY = ((double[])Scales)[1];
-                    if (((xrefScaleX.Equals(1d) && xrefScaleY.Equals(1d)) && (null != block1.ExternalReference))) {
-                        double xrefUnitScale = this.Document.getInsUnitScale(block1.ExternalReference.InsUnits);
+                    if (((xrefScaleX.Equals(1d) && xrefScaleY.Equals(1d)) && (null != xrefBlock.ExternalReference))) {
+                        double xrefUnitScale = this.Document.getInsUnitScale(xrefBlock.ExternalReference.InsUnits);
                         xrefScaleX = xrefUnitScale;
                         xrefScaleY = xrefUnitScale;
                     }
                 }
-                xrefSucceeded = this.CmdInsert(block1.Name, InsertionPoint, xrefScaleX, xrefScaleY, RotationAngle);
+                xrefSucceeded = this.CmdInsert(xrefBlock.Name, InsertionPoint, xrefScaleX, xrefScaleY, RotationAngle);
                 if ((ToBack != 0)) {
                     vdInsert objA = null;
                     if (xrefSucceeded) {
                         // The new insert is taken to be the last entity in the layout. If it is
                         // not a vdInsert of this block, the attach counts as failed.
                         objA = this.Document.ActionLayout.Entities.ListPosition.Last() as vdInsert;
-                        if (((objA == null) || !ReferenceEquals(objA.Block, block1))) {
+                        if (((objA == null) || !ReferenceEquals(objA.Block, xrefBlock))) {
                             xrefSucceeded = false;
                         }
                     }
@@ -427,8 +427,8 @@ namespace MiviTro.Professional.ActionUtilities
                     // For "*", the distinct file names are gathered first. Detaching while
                     // enumerating ExternalReferences would change the collection being iterated.
                     StringArray detachNames = new StringArray();
-                    foreach (vdDocument document1 in this.Document.TopMostDocumet.ExternalReferences) {
-                        string detachFileName = MiviTro.Professional.Utilities.vdGlobals.GetFileName(document1.FileName);
+                    foreach (vdDocument detachRefDocument in this.Document.TopMostDocumet.ExternalReferences) {
+                        string detachFileName = MiviTro.Professional.Utilities.vdGlobals.GetFileName(detachRefDocument.FileName);
                         if (!detachNames.Contains(detachFileName, true)) {
                             detachNames.AddItem(detachFileName);
                         }
@@ -449,8 +449,8 @@ namespace MiviTro.Professional.ActionUtilities
             else if ((xrefOption == "B")) {
                 if ((XrefName == "*")) {
                     StringArray bindNames = new StringArray();
-                    foreach (vdDocument document2 in this.Document.TopMostDocumet.ExternalReferences) {
-                        string bindFileName = MiviTro.Professional.Utilities.vdGlobals.GetFileName(document2.FileName);
+                    foreach (vdDocument bindRefDocument in this.Document.TopMostDocumet.ExternalReferences) {
+                        string bindFileName = MiviTro.Professional.Utilities.vdGlobals.GetFileName(bindRefDocument.FileName);
                         if (!bindNames.Contains(bindFileName, true)) {
                             bindNames.AddItem(bindFileName);
                         }
@@ -494,33 +494,33 @@ namespace MiviTro.Professional.ActionUtilities
                 return false;
             }
             if (((image != null) && (null != image.ImageDefinition))) {
-                gPoint point1;
-                vdSelection selection1 = new vdSelection();
+                gPoint imageInsertionPoint;
+                vdSelection dragSelection = new vdSelection();
                 // The one-item selection only feeds the drag preview while the user places the
                 // image. Its events are frozen so the document's selection handlers are not
                 // triggered.
-                selection1.FreezeEvents = true;
-                selection1.AddItem(image, false, vdSelection.AddItemCheck.Nochecking);
+                dragSelection.FreezeEvents = true;
+                dragSelection.AddItem(image, false, vdSelection.AddItemCheck.Nochecking);
                 if (IsObjectUser(InsertionPoint)) {
                     Prompt("Insertion Point:");
                     // The drag starts from the world origin expressed in user coordinates.
-                    ActionGetTranfromSelection action1 = new ActionGetTranfromSelection(this.Document.World2UserMatrix.Transform(new gPoint()), this.Document.ActiveLayOut, selection1, ActionTransformParameter.Translation);
-                    action1.ValueTypeProp = BaseAction.valueType.POINT;
-                    this.Document.ActionAdd(action1);
-                    StatusCode code1 = this.Document.ActionWaitToFinish(action1);
+                    ActionGetTranfromSelection dragAction = new ActionGetTranfromSelection(this.Document.World2UserMatrix.Transform(new gPoint()), this.Document.ActiveLayOut, dragSelection, ActionTransformParameter.Translation);
+                    dragAction.ValueTypeProp = BaseAction.valueType.POINT;
+                    this.Document.ActionAdd(dragAction);
+                    StatusCode dragStatus = this.Document.ActionWaitToFinish(dragAction);
                     Prompt(null);
-                    if (((code1 != StatusCode.Success) || !(action1.Value is gPoint))) {
+                    if (((dragStatus != StatusCode.Success) || !(dragAction.Value is gPoint))) {
                         return this.RaiseErrorAndFail("CmdImage");
                     }
                     // A copy is taken so later changes to the action's value do not move the
                     // image.
-                    point1 = new gPoint((gPoint)action1.Value);
+                    imageInsertionPoint = new gPoint((gPoint)dragAction.Value);
                 }
                 else {
-                    point1 = InsertionPoint as gPoint;
+                    imageInsertionPoint = InsertionPoint as gPoint;
                 }
                 // The point is in user coordinates and is stored in world coordinates.
-                image.InsertionPoint = this.Document.User2WorldMatrix.Transform(point1);
+                image.InsertionPoint = this.Document.User2WorldMatrix.Transform(imageInsertionPoint);
                 image.Update();
                 image.Invalidate();
                 this.Document.ActionLayout.Entities.AddItem(image);
@@ -643,11 +643,11 @@ namespace MiviTro.Professional.ActionUtilities
                         double textStyleWidth = (double)Width;
                         // Adding the style and setting it up form a single undo step.
                         this.Document.UndoHistory.StoreUndoGroup(true, "TEXTSTYLE");
-                        vdTextstyle style1 = this.Document.TextStyles.Add(textStyleName);
-                        style1.FontFile = textStyleFont;
-                        style1.Height = textStyleHeight;
-                        style1.Update();
-                        style1.setDocumentDefaults();
+                        vdTextstyle newTextStyle = this.Document.TextStyles.Add(textStyleName);
+                        newTextStyle.FontFile = textStyleFont;
+                        newTextStyle.Height = textStyleHeight;
+                        newTextStyle.Update();
+                        newTextStyle.setDocumentDefaults();
                         this.Document.UndoHistory.StoreUndoGroup(false, "TEXTSTYLE");
                         if ((this.Document != null)) {
                             this.Document.RaiseActionEnd("CmdTextStyle");
@@ -703,8 +703,8 @@ namespace MiviTro.Professional.ActionUtilities
             if (((this.Document != null) && this.Document.RaiseActionStart("CmdMakeBlock"))) {
                 return false;
             }
-            vdBlock block1;
-            gPoint point1;
+            vdBlock newBlock;
+            gPoint blockBasePoint;
             gPoint origin;
             string makeBlockName;
             if (IsObjectUser(BlockName)) {
@@ -718,52 +718,52 @@ namespace MiviTro.Professional.ActionUtilities
             else {
                 makeBlockName = (string)BlockName;
             }
-            block1 = this.Document.Blocks.FindName(makeBlockName);
+            newBlock = this.Document.Blocks.FindName(makeBlockName);
             // A name that belongs to an external reference is refused. Any other existing block is
             // redefined.
-            if (((block1 == null) || !(block1.IsXref))) {
+            if (((newBlock == null) || !(newBlock.IsXref))) {
                 if (IsObjectUser(InsertionPoint)) {
                     Prompt("Insertion Point:");
-                    StatusCode code1 = this.Document.ActionUtility.getUserPoint(out point1);
+                    StatusCode basePointStatus = this.Document.ActionUtility.getUserPoint(out blockBasePoint);
                     Prompt(null);
-                    if (code1 != StatusCode.Success) {
+                    if (basePointStatus != StatusCode.Success) {
                         return this.RaiseErrorAndFail("CmdMakeBlock");
                     }
                 }
                 else {
-                    point1 = InsertionPoint as gPoint;
+                    blockBasePoint = InsertionPoint as gPoint;
                 }
                 // The block origin is the picked point converted to world coordinates.
-                origin = this.Document.User2WorldMatrix.Transform(point1);
+                origin = this.Document.User2WorldMatrix.Transform(blockBasePoint);
                 // CmdSelect must fill the selection set read below. If it fails, no block is made
                 // and no undo group is opened.
                 if (this.CmdSelect(SelectionSet)) {
                     this.Document.UndoHistory.StoreUndoGroup(true, "BLOCK");
-                    block1 = this.Document.Blocks.Add(makeBlockName);
+                    newBlock = this.Document.Blocks.Add(makeBlockName);
                     // Clearing the entities means redefining an existing block replaces its
                     // contents rather than adding to them.
-                    block1.Entities.EraseAll();
-                    block1.Origin = origin;
+                    newBlock.Entities.EraseAll();
+                    newBlock.Origin = origin;
                     // The figures are taken from the selection set named "VDRAW_PREVIOUS_SELSET".
-                    vdSelection selection1 = this.Document.Selections.Add("VDRAW_PREVIOUS_SELSET");
-                    ResolveReferenceObjects objects1 = new ResolveReferenceObjects(block1.Entities, selection1, 0);
-                    foreach (vdFigure figure1 in selection1) {
+                    vdSelection previousSelection = this.Document.Selections.Add("VDRAW_PREVIOUS_SELSET");
+                    ResolveReferenceObjects blockReferences = new ResolveReferenceObjects(newBlock.Entities, previousSelection, 0);
+                    foreach (vdFigure selectedFigure in previousSelection) {
                         // Figures already copied, for example as references of an earlier figure,
                         // are not added twice.
-                        if ((null == objects1.GetNewAddedOfItem(figure1))) {
-                            objects1.AddReference(figure1, false, false);
+                        if ((null == blockReferences.GetNewAddedOfItem(selectedFigure))) {
+                            blockReferences.AddReference(selectedFigure, false, false);
                         }
-                        figure1.Invalidate();
+                        selectedFigure.Invalidate();
                         // The originals are marked deleted, not removed from the layout, so the
                         // undo group can bring them back.
-                        figure1.Deleted = true;
-                        figure1.Update();
+                        selectedFigure.Deleted = true;
+                        selectedFigure.Update();
                     }
-                    block1.Update();
-                    block1.setDocumentDefaults();
-                    selection1.Invalidate();
+                    newBlock.Update();
+                    newBlock.setDocumentDefaults();
+                    previousSelection.Invalidate();
                     // The selection is emptied so the deleted originals are not kept in it.
-                    selection1.RemoveAll();
+                    previousSelection.RemoveAll();
                     this.Document.UndoHistory.StoreUndoGroup(false, "BLOCK");
                     if ((this.Document != null)) {
                         this.Document.RaiseActionEnd("CmdMakeBlock");
@@ -840,17 +840,17 @@ namespace MiviTro.Professional.ActionUtilities
         /// false and distance stays 0.
         /// </summary>
         public bool cmdDistance(bool showdialogresult, out double distance) {
-            gPoint point1 = null;
+            gPoint firstDistancePoint = null;
             distance = 0;
             if (((this.Document != null) && this.Document.RaiseActionStart("cmdDistance"))) {
                 return false;
             }
             Prompt("Select First Point:");
-            StatusCode code1 = this.Document.ActionUtility.getUserPoint(out point1);
+            StatusCode firstPointStatus = this.Document.ActionUtility.getUserPoint(out firstDistancePoint);
             Prompt(null);
-            if ((null != point1)) {
+            if ((null != firstDistancePoint)) {
                 Prompt("Select Second Point:");
-                object pickedDistance = this.Document.ActionUtility.getUserDist(point1);
+                object pickedDistance = this.Document.ActionUtility.getUserDist(firstDistancePoint);
                 Prompt(null);
                 if ((null != pickedDistance)) {
                     if (showdialogresult) {
@@ -895,7 +895,7 @@ namespace MiviTro.Professional.ActionUtilities
                 return false;
             }
             string areaMode = "";
-            vdFigure figure1 = null;
+            vdFigure areaFigure = null;
             if (IsObjectUser(type)) {
                 Prompt("(P)oints / (E)ntity [(E)ntity]:");
                 // The typed answers P/p and E/e map to "Points" and "Entity". An empty answer
@@ -933,10 +933,10 @@ namespace MiviTro.Professional.ActionUtilities
                 if ((areaMode == "E"))
                 {
                     Prompt("Select a Figure");
-                    gPoint point1;
-                    StatusCode code1 = this.Document.ActionUtility.getUserEntity(out figure1, out point1, vdDocument.LockLayerMethodEnum.EnableAll);
+                    gPoint entityPickPoint;
+                    StatusCode entityPickStatus = this.Document.ActionUtility.getUserEntity(out areaFigure, out entityPickPoint, vdDocument.LockLayerMethodEnum.EnableAll);
                     Prompt(null);
-                    if (code1 != StatusCode.Success)
+                    if (entityPickStatus != StatusCode.Success)
                     {
                         return this.RaiseErrorAndFail("CmdArea");
                     }
@@ -948,44 +948,44 @@ namespace MiviTro.Professional.ActionUtilities
                         return this.RaiseErrorAndFail("CmdArea");
                     }
                     // In points mode, the user draws a polyline and its area is measured.
-                    figure1 = getUserPolyline();
+                    areaFigure = getUserPolyline();
                 }
             }
             else
             {
-                figure1 = fig as vdFigure;
+                areaFigure = fig as vdFigure;
             }
             // A curve gives both area and length. A hatch gives the sum over every curve of every
             // boundary loop. A 3D face gives area only, with length left at 0. Any other figure,
             // or null, fails.
-            vdCurve curve1 = figure1 as vdCurve;
-            if ((null != curve1))
+            vdCurve areaCurve = areaFigure as vdCurve;
+            if ((null != areaCurve))
             {
-                area = curve1.Area();
-                length = curve1.Length();
+                area = areaCurve.Area();
+                length = areaCurve.Length();
             }
             else
             {
-                vdPolyhatch hatch1 = figure1 as vdPolyhatch;
-                if ((null != hatch1))
+                vdPolyhatch areaHatch = areaFigure as vdPolyhatch;
+                if ((null != areaHatch))
                 {
                     area = 0;
                     length = 0;
-                    foreach (vdCurves curves1 in hatch1.PolyCurves) {
-                        foreach (vdCurve curve2 in curves1) {
-                            area += curve2.Area();
-                            length += curve2.Length();
+                    foreach (vdCurves boundaryLoop in areaHatch.PolyCurves) {
+                        foreach (vdCurve loopCurve in boundaryLoop) {
+                            area += loopCurve.Area();
+                            length += loopCurve.Length();
                         }
                     }
                 }
                 else
                 {
-                    vd3DFace face1 = figure1 as vd3DFace;
-                    if ((null == face1))
+                    vd3DFace areaFace = areaFigure as vd3DFace;
+                    if ((null == areaFace))
                     {
                         return this.RaiseErrorAndFail("CmdArea");
                     }
-                    area = face1.Area();
+                    area = areaFace.Area();
                 }
             }
             if ((this.Document != null))
