@@ -41,10 +41,10 @@ namespace MiviTro.Professional.ActionUtilities
             ActionDimension action = null;
             vdDimension entity = null;
             double radius = 0.0;
-            gPoint point2 = null;
-            gPoint point3 = null;
-            gPoint point4 = null;
-            gPoint point8 = null;
+            gPoint firstDefPoint = null;
+            gPoint secondDefPoint = null;
+            gPoint dimLinePoint = null;
+            gPoint thirdDefPoint = null;
             int dimSegmentIndex = -1;
             double previewRotation = 0.0;
             bool useAsReference = true;
@@ -57,7 +57,7 @@ namespace MiviTro.Professional.ActionUtilities
                     if ((Type == VdConstDimType.dim_Diameter) || (Type == VdConstDimType.dim_Radial))
                     {
                         this.Prompt("Select a Circle or Arc:");
-                        StatusCode userEntity = this.Document.ActionUtility.getUserEntity(out figure, out point4, vdDocument.LockLayerMethodEnum.EnableAll);
+                        StatusCode userEntity = this.Document.ActionUtility.getUserEntity(out figure, out dimLinePoint, vdDocument.LockLayerMethodEnum.EnableAll);
                         this.Prompt(null);
                         if (userEntity != StatusCode.Success)
                         {
@@ -66,7 +66,7 @@ namespace MiviTro.Professional.ActionUtilities
                         // The picked circle or arc and its pick point go back in through the
                         // object[] form. The events for this command are raised here, and the
                         // method returns before the shared cleanup.
-                        dimSucceeded = this.CmdDim(Type, new object[] { figure, point4 }, Position, Rotation);
+                        dimSucceeded = this.CmdDim(Type, new object[] { figure, dimLinePoint }, Position, Rotation);
                         if (dimSucceeded)
                         {
                             if (this.Document != null)
@@ -88,9 +88,9 @@ namespace MiviTro.Professional.ActionUtilities
                     {
                         this.Prompt("First Point:");
                     }
-                    StatusCode code2 = this.Document.ActionUtility.getUserPoint(out point2);
+                    StatusCode firstDefPointStatus = this.Document.ActionUtility.getUserPoint(out firstDefPoint);
                     this.Prompt(null);
-                    if (code2 != StatusCode.Success)
+                    if (firstDefPointStatus != StatusCode.Success)
                     {
                         break;
                     }
@@ -102,18 +102,18 @@ namespace MiviTro.Professional.ActionUtilities
                     {
                         this.Prompt("Second Point:");
                     }
-                    StatusCode code3 = this.Document.ActionUtility.getUserRefPoint(point2, out point3);
+                    StatusCode secondDefPointStatus = this.Document.ActionUtility.getUserRefPoint(firstDefPoint, out secondDefPoint);
                     this.Prompt(null);
-                    if (code3 != StatusCode.Success)
+                    if (secondDefPointStatus != StatusCode.Success)
                     {
                         break;
                     }
                     if (Type == VdConstDimType.dim_Angular)
                     {
                         this.Prompt("Second Angle Endpoint:");
-                        StatusCode code = this.Document.ActionUtility.getUserRefPoint(point2, out point8);
+                        StatusCode thirdDefPointStatus = this.Document.ActionUtility.getUserRefPoint(firstDefPoint, out thirdDefPoint);
                         this.Prompt(null);
-                        if (code != StatusCode.Success)
+                        if (thirdDefPointStatus != StatusCode.Success)
                         {
                             break;
                         }
@@ -123,12 +123,12 @@ namespace MiviTro.Professional.ActionUtilities
                 {
                     if (DefPoints is vdFigure)
                     {
-                        vdFigure figure2 = DefPoints as vdFigure;
-                        if (figure2 == null)
+                        vdFigure suppliedFigure = DefPoints as vdFigure;
+                        if (suppliedFigure == null)
                         {
                             break;
                         }
-                        figure = figure2;
+                        figure = suppliedFigure;
                         // The first MID osnap point of the figure stands in for a user pick point
                         // on it.
                         vdOsnapPoints osnapPoints = new vdOsnapPoints(null, null, 50, 0.0, 0.0);
@@ -182,12 +182,12 @@ namespace MiviTro.Professional.ActionUtilities
                         {
                             break;
                         }
-                        vdFigure figure3 = objArray[0] as vdFigure;
-                        if ((figure3 == null) || !(objArray[1] is gPoint))
+                        vdFigure pairFigure = objArray[0] as vdFigure;
+                        if ((pairFigure == null) || !(objArray[1] is gPoint))
                         {
                             break;
                         }
-                        figure = figure3;
+                        figure = pairFigure;
                     }
                     if (figure == null)
                     {
@@ -195,10 +195,10 @@ namespace MiviTro.Professional.ActionUtilities
                     }
                     if (Type == VdConstDimType.dim_Angular)
                     {
-                        vdArc arc2 = null;
+                        vdArc angularArc = null;
                         if (figure is vdArc)
                         {
-                            arc2 = figure as vdArc;
+                            angularArc = figure as vdArc;
                         }
                         else
                         {
@@ -213,71 +213,71 @@ namespace MiviTro.Professional.ActionUtilities
                             {
                                 break;
                             }
-                            gPoint point9 = new gPoint(objArray[1] as gPoint);
-                            point9 = this.Document.User2WorldMatrix.Transform(point9);
-                            vdCurve segmentAtPoint = polyline.GetSegmentAtPoint(point9);
+                            gPoint segmentPickPoint = new gPoint(objArray[1] as gPoint);
+                            segmentPickPoint = this.Document.User2WorldMatrix.Transform(segmentPickPoint);
+                            vdCurve segmentAtPoint = polyline.GetSegmentAtPoint(segmentPickPoint);
                             if (segmentAtPoint is vdLine)
                             {
                                 break;
                             }
-                            arc2 = segmentAtPoint as vdArc;
-                            if (arc2 == null)
+                            angularArc = segmentAtPoint as vdArc;
+                            if (angularArc == null)
                             {
                                 break;
                             }
-                            dimSegmentIndex = polyline.SegmentIndexFromPoint(point9, Globals.DefaultPointEquality);
+                            dimSegmentIndex = polyline.SegmentIndexFromPoint(segmentPickPoint, Globals.DefaultPointEquality);
                             if (dimSegmentIndex == -1)
                             {
                                 break;
                             }
                         }
-                        if (arc2 != null)
+                        if (angularArc != null)
                         {
                             // The centre is taken into the arc's ECS so that Polar with StartAngle
                             // and EndAngle gives the arc's end points. All three points then go
                             // ECS to world to user.
-                            point2 = arc2.ECSMatrix.GetInvertion().Transform(arc2.Center);
-                            point3 = gPoint.Polar(point2, arc2.StartAngle, arc2.Radius);
-                            point8 = gPoint.Polar(point2, arc2.EndAngle, arc2.Radius);
-                            point2 = arc2.ECSMatrix.Transform(point2);
-                            point2 = this.Document.World2UserMatrix.Transform(point2);
-                            point3 = arc2.ECSMatrix.Transform(point3);
-                            point3 = this.Document.World2UserMatrix.Transform(point3);
-                            point8 = arc2.ECSMatrix.Transform(point8);
-                            point8 = this.Document.World2UserMatrix.Transform(point8);
+                            firstDefPoint = angularArc.ECSMatrix.GetInvertion().Transform(angularArc.Center);
+                            secondDefPoint = gPoint.Polar(firstDefPoint, angularArc.StartAngle, angularArc.Radius);
+                            thirdDefPoint = gPoint.Polar(firstDefPoint, angularArc.EndAngle, angularArc.Radius);
+                            firstDefPoint = angularArc.ECSMatrix.Transform(firstDefPoint);
+                            firstDefPoint = this.Document.World2UserMatrix.Transform(firstDefPoint);
+                            secondDefPoint = angularArc.ECSMatrix.Transform(secondDefPoint);
+                            secondDefPoint = this.Document.World2UserMatrix.Transform(secondDefPoint);
+                            thirdDefPoint = angularArc.ECSMatrix.Transform(thirdDefPoint);
+                            thirdDefPoint = this.Document.World2UserMatrix.Transform(thirdDefPoint);
                         }
                     }
                     else if ((Type == VdConstDimType.dim_Diameter) || (Type == VdConstDimType.dim_Radial))
                     {
-                        point4 = objArray[1] as gPoint;
+                        dimLinePoint = objArray[1] as gPoint;
                         // Pick points are user-space, and closest-point queries need world space.
-                        point4 = this.Document.User2WorldMatrix.Transform(point4);
+                        dimLinePoint = this.Document.User2WorldMatrix.Transform(dimLinePoint);
                         if (figure is vdCircle)
                         {
-                            point4 = ((vdCircle)figure).getClosestPointTo(point4);
-                            if (point4 == null)
+                            dimLinePoint = ((vdCircle)figure).getClosestPointTo(dimLinePoint);
+                            if (dimLinePoint == null)
                             {
                                 break;
                             }
-                            point4 = figure.ECSMatrix.GetInvertion().Transform(point4);
+                            dimLinePoint = figure.ECSMatrix.GetInvertion().Transform(dimLinePoint);
                             radius = ((vdCircle)figure).Radius;
-                            point2 = figure.ECSMatrix.GetInvertion().Transform(((vdCircle)figure).Center);
+                            firstDefPoint = figure.ECSMatrix.GetInvertion().Transform(((vdCircle)figure).Center);
                             // This snaps the point onto the circle in ECS at exactly the radius.
                             // For centre (0,0), radius 2 and a closest point near (2.01,0), it
                             // gives (2,0).
-                            point4 = gPoint.Polar(point2, Globals.GetAngle(point2, point4), radius);
+                            dimLinePoint = gPoint.Polar(firstDefPoint, Globals.GetAngle(firstDefPoint, dimLinePoint), radius);
                         }
                         else if (figure is vdArc)
                         {
-                            point4 = ((vdArc)figure).getClosestPointTo(point4);
-                            if (point4 == null)
+                            dimLinePoint = ((vdArc)figure).getClosestPointTo(dimLinePoint);
+                            if (dimLinePoint == null)
                             {
                                 break;
                             }
-                            point4 = figure.ECSMatrix.GetInvertion().Transform(point4);
+                            dimLinePoint = figure.ECSMatrix.GetInvertion().Transform(dimLinePoint);
                             radius = ((vdArc)figure).Radius;
-                            point2 = figure.ECSMatrix.GetInvertion().Transform(((vdArc)figure).Center);
-                            point4 = gPoint.Polar(point2, Globals.GetAngle(point2, point4), radius);
+                            firstDefPoint = figure.ECSMatrix.GetInvertion().Transform(((vdArc)figure).Center);
+                            dimLinePoint = gPoint.Polar(firstDefPoint, Globals.GetAngle(firstDefPoint, dimLinePoint), radius);
                         }
                         else
                         {
@@ -286,11 +286,11 @@ namespace MiviTro.Professional.ActionUtilities
                                 break;
                             }
                             vdPolyline pline = figure as vdPolyline;
-                            point4 = objArray[1] as gPoint;
-                            point4 = this.Document.User2WorldMatrix.Transform(point4);
+                            dimLinePoint = objArray[1] as gPoint;
+                            dimLinePoint = this.Document.User2WorldMatrix.Transform(dimLinePoint);
                             // SegmentIndexFromPoint returns -1 when the pick is on no segment, and
                             // that ends the command as a failure.
-                            dimSegmentIndex = pline.SegmentIndexFromPoint(point4, Globals.DefaultPointEquality);
+                            dimSegmentIndex = pline.SegmentIndexFromPoint(dimLinePoint, Globals.DefaultPointEquality);
                             if (dimSegmentIndex == -1)
                             {
                                 break;
@@ -344,11 +344,11 @@ namespace MiviTro.Professional.ActionUtilities
                         }
                         if (Type == VdConstDimType.dim_Diameter)
                         {
-                            // For a diameter, the centre is moved to the point opposite point4.
-                            // With centre (0,0), radius 2 and point4 (2,0), the angle from point4
-                            // to the centre is π, so point2 becomes (-2,0) and the two ends span
+                            // For a diameter, the centre is moved to the point opposite dimLinePoint.
+                            // With centre (0,0), radius 2 and dimLinePoint (2,0), the angle from dimLinePoint
+                            // to the centre is π, so firstDefPoint becomes (-2,0) and the two ends span
                             // the diameter.
-                            point2 = gPoint.Polar(point2, Globals.GetAngle(point4, point2), radius);
+                            firstDefPoint = gPoint.Polar(firstDefPoint, Globals.GetAngle(dimLinePoint, firstDefPoint), radius);
                         }
                         // Radial and diameter points are in the figure's ECS, so the finished
                         // dimension is moved by that ECS instead of by User2World.
@@ -362,10 +362,10 @@ namespace MiviTro.Professional.ActionUtilities
                         }
                         if (figure is vdLine)
                         {
-                            point2 = ((vdLine)figure).StartPoint;
-                            point3 = ((vdLine)figure).EndPoint;
-                            point2 = this.Document.World2UserMatrix.Transform(point2);
-                            point3 = this.Document.World2UserMatrix.Transform(point3);
+                            firstDefPoint = ((vdLine)figure).StartPoint;
+                            secondDefPoint = ((vdLine)figure).EndPoint;
+                            firstDefPoint = this.Document.World2UserMatrix.Transform(firstDefPoint);
+                            secondDefPoint = this.Document.World2UserMatrix.Transform(secondDefPoint);
                         }
                         else
                         {
@@ -373,15 +373,15 @@ namespace MiviTro.Professional.ActionUtilities
                             {
                                 break;
                             }
-                            vdPolyline polyline3 = figure as vdPolyline;
-                            point4 = objArray[1] as gPoint;
-                            point4 = this.Document.User2WorldMatrix.Transform(point4);
-                            dimSegmentIndex = polyline3.SegmentIndexFromPoint(point4, Globals.DefaultPointEquality);
+                            vdPolyline alignedPolyline = figure as vdPolyline;
+                            dimLinePoint = objArray[1] as gPoint;
+                            dimLinePoint = this.Document.User2WorldMatrix.Transform(dimLinePoint);
+                            dimSegmentIndex = alignedPolyline.SegmentIndexFromPoint(dimLinePoint, Globals.DefaultPointEquality);
                             if (dimSegmentIndex == -1)
                             {
                                 break;
                             }
-                            vdCurve dimSegment = polyline3.GetFigureAtSegmentIndex(dimSegmentIndex);
+                            vdCurve dimSegment = alignedPolyline.GetFigureAtSegmentIndex(dimSegmentIndex);
                             if (dimSegment == null)
                             {
                                 break;
@@ -423,10 +423,10 @@ namespace MiviTro.Professional.ActionUtilities
                             }
                             // Arc segments are measured as the straight chord between their end
                             // points.
-                            point2 = ((vdArc)dimSegment).getStartPoint();
-                            point3 = ((vdArc)dimSegment).getEndPoint();
-                            point2 = this.Document.World2UserMatrix.Transform(point2);
-                            point3 = this.Document.World2UserMatrix.Transform(point3);
+                            firstDefPoint = ((vdArc)dimSegment).getStartPoint();
+                            secondDefPoint = ((vdArc)dimSegment).getEndPoint();
+                            firstDefPoint = this.Document.World2UserMatrix.Transform(firstDefPoint);
+                            secondDefPoint = this.Document.World2UserMatrix.Transform(secondDefPoint);
                         }
                     }
                 }
@@ -440,12 +440,12 @@ namespace MiviTro.Professional.ActionUtilities
                             // Vertical end points force a rotation of π/2 and horizontal ones
                             // force 0, and either turns auto-rotation off. When both points
                             // coincide, the second test wins and gives 0.
-                            if (point2.x == point3.x)
+                            if (firstDefPoint.x == secondDefPoint.x)
                             {
                                 Rotation = Globals.HALF_PI;
                                 AutoRotated = false;
                             }
-                            if (point2.y == point3.y)
+                            if (firstDefPoint.y == secondDefPoint.y)
                             {
                                 Rotation = 0.0;
                                 AutoRotated = false;
@@ -453,15 +453,15 @@ namespace MiviTro.Professional.ActionUtilities
                         }
                         // The preview action lets the user place the dimension line. Radial and
                         // diameter types skip it and place their text later.
-                        action = new ActionDimension(Type, point2, point3, point8, Rotation, this.Document.ActiveLayOut, AutoRotated);
+                        action = new ActionDimension(Type, firstDefPoint, secondDefPoint, thirdDefPoint, Rotation, this.Document.ActiveLayOut, AutoRotated);
                         Document.ActionAdd(action);
-                        StatusCode code4 = Document.ActionWaitToFinish(action, true);
+                        StatusCode positionStatus = Document.ActionWaitToFinish(action, true);
                         this.Prompt(null);
-                        if (code4 != StatusCode.Success)
+                        if (positionStatus != StatusCode.Success)
                         {
                             break;
                         }
-                        point4 = action.Value as gPoint;
+                        dimLinePoint = action.Value as gPoint;
                         // This is the rotation the preview ended with. It is used only if
                         // AutoRotated is still true.
                         previewRotation = ((vdDimension)action.Entity).Rotation;
@@ -471,7 +471,7 @@ namespace MiviTro.Professional.ActionUtilities
                 {
                     // A supplied Position is used as the line position, except for radial and
                     // diameter types, which keep the point on the curve.
-                    point4 = Position as gPoint;
+                    dimLinePoint = Position as gPoint;
                 }
                 entity = new vdDimension();
                 entity.SetUnRegisterDocument(Document);
@@ -481,20 +481,20 @@ namespace MiviTro.Professional.ActionUtilities
                 entity.InitializeProperties();
                 entity.setDocumentDefaults();
                 entity.dimType = Type;
-                entity.DefPoint1 = point2;
-                if (point3 != null)
+                entity.DefPoint1 = firstDefPoint;
+                if (secondDefPoint != null)
                 {
-                    entity.DefPoint2 = point3;
+                    entity.DefPoint2 = secondDefPoint;
                 }
-                if (point8 != null)
+                if (thirdDefPoint != null)
                 {
-                    entity.DefPoint3 = point8;
+                    entity.DefPoint3 = thirdDefPoint;
                 }
                 if (entity.dimType == VdConstDimType.dim_Angular)
                 {
-                    entity.DefPoint1 = point2;
-                    entity.DefPoint3 = point3;
-                    entity.DefPoint4 = point8;
+                    entity.DefPoint1 = firstDefPoint;
+                    entity.DefPoint3 = secondDefPoint;
+                    entity.DefPoint4 = thirdDefPoint;
                     // For angular dimensions a Rotation of exactly 1.0 is used as a flag for the
                     // Length angular type, not as an angle.
                     if (Rotation == 1.0)
@@ -510,17 +510,17 @@ namespace MiviTro.Professional.ActionUtilities
                 {
                     entity.Rotation = previewRotation;
                 }
-                if (point4 != null)
+                if (dimLinePoint != null)
                 {
-                    entity.LinePosition = point4;
+                    entity.LinePosition = dimLinePoint;
                 }
                 entity.Update();
                 entity.Transformby(dimToWorld);
                 // HorizontalRotation is the angle of the entity's ECS X axis as seen in user
                 // space. It is measured from ECS (0,0) to (1,0), both taken to user space.
-                gPoint point10 = this.Document.World2UserMatrix.Transform(entity.ECSMatrix.Transform(new gPoint(0.0, 0.0)));
-                gPoint point11 = this.Document.World2UserMatrix.Transform(entity.ECSMatrix.Transform(new gPoint(1.0, 0.0)));
-                entity.HorizontalRotation = point10.GetAngle(point11);
+                gPoint ecsOriginInUser = this.Document.World2UserMatrix.Transform(entity.ECSMatrix.Transform(new gPoint(0.0, 0.0)));
+                gPoint ecsXAxisInUser = this.Document.World2UserMatrix.Transform(entity.ECSMatrix.Transform(new gPoint(1.0, 0.0)));
+                entity.HorizontalRotation = ecsOriginInUser.GetAngle(ecsXAxisInUser);
                 // This second Update picks up the transform and HorizontalRotation.
                 entity.Update();
                 Document.UndoHistory.PopEnable();
@@ -534,17 +534,17 @@ namespace MiviTro.Professional.ActionUtilities
                     // user space, so the user can place the text.
                     vdSelection entities = new vdSelection("test");
                     entities.AddItem((vdFigure)entity, false, vdSelection.AddItemCheck.Nochecking);
-                    vdArray<Int32Array> points2 = new vdArray<Int32Array>();
+                    vdArray<Int32Array> gripIndices = new vdArray<Int32Array>();
                     Int32Array array = new Int32Array();
                     array.AddItem(0);
-                    points2.AddItem(array);
-                    gPoint point12 = entity.TextPosition;
-                    point12 = this.Document.World2UserMatrix.Transform(point12);
-                    CmdMoveGripPoints move2 = new CmdMoveGripPoints(point12, this.Document.ActiveLayOut, entities, points2);
-                    this.Document.ActionAdd(move2);
-                    StatusCode code5 = this.Document.ActionWaitToFinish(move2, true);
+                    gripIndices.AddItem(array);
+                    gPoint textGripStart = entity.TextPosition;
+                    textGripStart = this.Document.World2UserMatrix.Transform(textGripStart);
+                    CmdMoveGripPoints textGripMove = new CmdMoveGripPoints(textGripStart, this.Document.ActiveLayOut, entities, gripIndices);
+                    this.Document.ActionAdd(textGripMove);
+                    StatusCode textGripStatus = this.Document.ActionWaitToFinish(textGripMove, true);
                     this.Prompt(null);
-                    if (code5 != StatusCode.Success)
+                    if (textGripStatus != StatusCode.Success)
                     {
                         Document.UndoHistory.StoreUndoGroup(false, "CmdDim");
                         break;
@@ -623,13 +623,13 @@ namespace MiviTro.Professional.ActionUtilities
             {
                 return false;
             }
-            gPoint point2;
+            gPoint pointLocation;
             if (this.IsObjectUser(point))
             {
                 this.Prompt("Point:");
-                StatusCode userPoint = this.Document.ActionUtility.getUserPoint(out point2);
+                StatusCode pointPickStatus = this.Document.ActionUtility.getUserPoint(out pointLocation);
                 this.Prompt(null);
-                if (userPoint != StatusCode.Success)
+                if (pointPickStatus != StatusCode.Success)
                 {
                     if (this.Document != null)
                     {
@@ -641,14 +641,14 @@ namespace MiviTro.Professional.ActionUtilities
             else
             {
                 // A non-gPoint argument becomes null here.
-                point2 = point as gPoint;
+                pointLocation = point as gPoint;
             }
             vdPoint entity = new vdPoint();
             entity.SetUnRegisterDocument(this.Document);
             this.Document.UndoHistory.PushEnable(false);
             entity.InitializeProperties();
             entity.setDocumentDefaults();
-            entity.InsertionPoint = point2;
+            entity.InsertionPoint = pointLocation;
             // The point is taken as user-space and stored in world space.
             entity.Transformby(this.Document.User2WorldMatrix);
             this.Document.UndoHistory.PopEnable();
