@@ -57,9 +57,9 @@ namespace MiviTro.Professional.ActionUtilities
                     if ((Type == VdConstDimType.dim_Diameter) || (Type == VdConstDimType.dim_Radial))
                     {
                         this.Prompt("Select a Circle or Arc:");
-                        StatusCode userEntity = this.Document.ActionUtility.getUserEntity(out figure, out dimLinePoint, vdDocument.LockLayerMethodEnum.EnableAll);
+                        StatusCode curvePickStatus = this.Document.ActionUtility.getUserEntity(out figure, out dimLinePoint, vdDocument.LockLayerMethodEnum.EnableAll);
                         this.Prompt(null);
-                        if (userEntity != StatusCode.Success)
+                        if (curvePickStatus != StatusCode.Success)
                         {
                             break;
                         }
