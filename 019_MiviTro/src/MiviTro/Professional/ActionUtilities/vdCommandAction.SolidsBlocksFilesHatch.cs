@@ -133,8 +133,7 @@ namespace MiviTro.Professional.ActionUtilities
 
         #region Cone
         public static void ConeEx(vdDocument doc) {
-            vdCommandAction action1 = new vdCommandAction(doc);
-            action1.CmdCone(null, null, null, null, null);
+            new vdCommandAction(doc).CmdCone(null, null, null, null, null);
         }
         public bool CmdCone(object CenterPoint, object BaseRadius, object TopRadius, object Height, object NumSegments) {
             if (((this.Document != null) && this.Document.RaiseActionStart("CmdCone"))) {
@@ -243,8 +242,7 @@ namespace MiviTro.Professional.ActionUtilities
         #endregion
         #region Sphere
         public static void SphereEx(vdDocument doc) {
-            vdCommandAction action1 = new vdCommandAction(doc);
-            action1.CmdSphere(null, null, null, null);
+            new vdCommandAction(doc).CmdSphere(null, null, null, null);
         }
         /// <summary>
         /// Follows the same prompt-or-use-argument pattern as CmdCone. The two segment counts set
@@ -327,8 +325,7 @@ namespace MiviTro.Professional.ActionUtilities
         #endregion
         #region Xref
         public static void CmdXrefEx(vdDocument doc) {
-            vdCommandAction action1 = new vdCommandAction(doc);
-            action1.CmdXref(null, null, null, null, null, 0);
+            new vdCommandAction(doc).CmdXref(null, null, null, null, null, 0);
         }
         public bool CmdXref(string CommandOption, string XrefName, object InsertionPoint, object Scales, object RotationAngle, short ToBack) {
             // A null, empty or whitespace option opens the external reference manager before the
@@ -485,9 +482,9 @@ namespace MiviTro.Professional.ActionUtilities
         #endregion
         #region Image
         public static void ImageEx(vdDocument doc) {
-            vdCommandAction action1 = new vdCommandAction(doc);
+            vdCommandAction imageCommand = new vdCommandAction(doc);
             // An empty file name makes the string overload open a file dialog.
-            action1.CmdImage("", null);
+            imageCommand.CmdImage("", null);
         }
         public bool CmdImage(vdImage image, object InsertionPoint) {
             if (((this.Document != null) && this.Document.RaiseActionStart("CmdImage"))) {
@@ -611,8 +608,7 @@ namespace MiviTro.Professional.ActionUtilities
         #endregion
         #region TextStyle
         public static void CmdTextStyleDialogEx(vdDocument doc) {
-            vdCommandAction action1 = new vdCommandAction(doc);
-            action1.CmdTextStyle("", null, null, null);
+            new vdCommandAction(doc).CmdTextStyle("", null, null, null);
         }
         public bool CmdTextStyle(object StyleName, object FontFileName, object Height, object Width) {
             if (((this.Document != null) && this.Document.RaiseActionStart("CmdTextStyle"))) {
@@ -665,8 +661,7 @@ namespace MiviTro.Professional.ActionUtilities
         #endregion
         #region DimStyle
         public static void CmdDimStyleDialogEx(vdDocument doc) {
-            vdCommandAction action1 = new vdCommandAction(doc);
-            action1.CmdDimStyleDialog();
+            new vdCommandAction(doc).CmdDimStyleDialog();
         }
 
         /// <summary>
@@ -696,8 +691,7 @@ namespace MiviTro.Professional.ActionUtilities
         #endregion
         #region MakeBlock
         public static void MakeBlockEx(vdDocument doc) {
-            vdCommandAction action1 = new vdCommandAction(doc);
-            action1.CmdMakeBlock(null, null, null);
+            new vdCommandAction(doc).CmdMakeBlock(null, null, null);
         }
         public bool CmdMakeBlock(object BlockName, object InsertionPoint, object SelectionSet) {
             if (((this.Document != null) && this.Document.RaiseActionStart("CmdMakeBlock"))) {
@@ -821,8 +815,7 @@ namespace MiviTro.Professional.ActionUtilities
         #endregion
         #region BHatch
         public static void bhatchEx(vdDocument doc) {
-            vdCommandAction action1 = new vdCommandAction(doc);
-            action1.bHatch();
+            new vdCommandAction(doc).bHatch();
         }
 		public void bHatch() 
 		{
@@ -832,8 +825,7 @@ namespace MiviTro.Professional.ActionUtilities
         #endregion
         #region GetDistance
         public static void GetDistanceEx(vdDocument doc) {
-            vdCommandAction action1 = new vdCommandAction(doc);
-            action1.cmdDistance();
+            new vdCommandAction(doc).cmdDistance();
         }
         /// <summary>
         /// A cancelled pick still raises the end notification, not an error, but the method returns
@@ -1001,8 +993,7 @@ namespace MiviTro.Professional.ActionUtilities
         /// Runs CmdSlice with every argument left to the user.
         /// </summary>
         public static void SliceEx(vdDocument doc) {
-            vdCommandAction action1 = new vdCommandAction(doc);
-            action1.CmdSlice(null, null, null, null);
+            new vdCommandAction(doc).CmdSlice(null, null, null, null);
         }
         #endregion
 
