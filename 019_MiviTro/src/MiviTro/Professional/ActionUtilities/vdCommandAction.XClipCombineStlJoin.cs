@@ -142,16 +142,16 @@ namespace MiviTro.Professional.ActionUtilities
                         p1 = this.Document.User2WorldMatrix.Transform(Picked);
                         // The second corner comes from a rubber-band rectangle action in view
                         // coordinates, anchored on the first corner in world coordinates.
-                        ActionGetRectFromPointCrossingDCS action1 = new ActionGetRectFromPointCrossingDCS(true);
+                        ActionGetRectFromPointCrossingDCS crossingWindowAction = new ActionGetRectFromPointCrossingDCS(true);
 
-                        action1.ReferencePoint = p1;
-                        this.Document.ActiveLayOut.ActionAdd(action1);
-                        StatusCode code = this.Document.ActionWaitToFinish(action1, true);
+                        crossingWindowAction.ReferencePoint = p1;
+                        this.Document.ActiveLayOut.ActionAdd(crossingWindowAction);
+                        StatusCode code = this.Document.ActionWaitToFinish(crossingWindowAction, true);
                         this.Prompt(null);
 
-                        if ((code == StatusCode.Success) && (action1.Value != null) && (action1.Value is gPoint))
+                        if ((code == StatusCode.Success) && (crossingWindowAction.Value != null) && (crossingWindowAction.Value is gPoint))
                         {
-                            gPoint p2 = action1.Value as gPoint;
+                            gPoint p2 = crossingWindowAction.Value as gPoint;
                             // The second corner comes back in view coordinates and is converted to
                             // world coordinates here. The first corner is added to the box in
                             // world coordinates.
