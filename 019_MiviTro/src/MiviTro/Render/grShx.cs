@@ -1238,11 +1238,11 @@ namespace MiviTro.Render
 
                             {
                                 gPoint p1 = param.CurrentPos;
-                                byte b2 = (byte)shapestruct.lpszSpecBytes[bytelen + 1];
-                                byte b3 = (byte)shapestruct.lpszSpecBytes[bytelen + 2];
+                                byte b2 = shapestruct.lpszSpecBytes[bytelen + 1];
+                                byte b3 = shapestruct.lpszSpecBytes[bytelen + 2];
                                 int b4 = (shapestruct.lpszSpecBytes[bytelen + 3] << 8) + shapestruct.lpszSpecBytes[bytelen + 4];
                                 sbyte b5 = (sbyte)shapestruct.lpszSpecBytes[bytelen + 5];
-                                sbyte b0 = (sbyte)(b5 < 0 ? b5 : b5);
+                                sbyte b0 = (b5 < 0 ? b5 : b5);
                                 int oct = (b0 & 0x70) >> 4;
                                 int pixradius = b0 & 7;
                                 if (pixradius == 0)
