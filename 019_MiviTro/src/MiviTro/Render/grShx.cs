@@ -663,7 +663,7 @@ namespace MiviTro.Render
                     i += 7;
                 }
                 else
-                    preproc.AddItem((char)arr[i]);
+                    preproc.AddItem(arr[i]);
             }
             vdArray<char> vdarr = new vdArray<char>();
 
@@ -997,7 +997,7 @@ namespace MiviTro.Render
             {
                 for (UInt32 bytelen = 0; (long)shapestruct.lpszSpecBytes.Length - 1 > bytelen; bytelen++)
                 {
-                    byte b = (byte)shapestruct.lpszSpecBytes[bytelen];
+                    byte b = shapestruct.lpszSpecBytes[bytelen];
                     switch (b)//b.code=0  end shape
                     {
                         case 0:
