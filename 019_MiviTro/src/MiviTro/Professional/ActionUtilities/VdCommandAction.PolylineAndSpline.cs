@@ -46,9 +46,9 @@ namespace MiviTro.Professional.ActionUtilities
 			//prompt for start point on active layout
 			gPoint firstpt;
 			Prompt("Specify Start Point:");
-			object obj = Document.ActionUtility.getUserPoint();
+			object userReply = Document.ActionUtility.getUserPoint();
 			Prompt(null);
-			gPoint pt = obj as gPoint;
+			gPoint pt = userReply as gPoint;
 			if (pt == null)
 			{
 				return null;
@@ -98,15 +98,15 @@ namespace MiviTro.Professional.ActionUtilities
 					// getUserActionEntity yields a gPoint for a picked point, a keyword string
 					// matching one of the accepted values, or null when the user cancels. A null
 					// falls through to the break below and ends the command.
-					obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut));
+					userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut));
 					Prompt(null);
 
-					if (obj != null)
+					if (userReply != null)
 					{
 
-						if (obj is gPoint)
+						if (userReply is gPoint)
 						{
-							firstpt = obj as gPoint;
+							firstpt = userReply as gPoint;
 							vertices.Add(firstpt);
 							ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 							ent.Update();
@@ -116,9 +116,9 @@ namespace MiviTro.Professional.ActionUtilities
 								continue;
 							Document.ActionDrawFigure(ent);
 						}
-						else if (obj is string)
+						else if (userReply is string)
 						{
-							if (string.Compare((string)obj, "Close") == 0)
+							if (string.Compare((string)userReply, "Close") == 0)
 							{
 								closed = true;
 								ent.Flag = VdConstPlineFlag.PlFlagCLOSE;
@@ -127,7 +127,7 @@ namespace MiviTro.Professional.ActionUtilities
 								if (!opaque)
 									Document.ActionDrawFigure(ent);
 							}
-							else if (string.Compare((string)obj, "Undo") == 0)
+							else if (string.Compare((string)userReply, "Undo") == 0)
 							{
 								ent.Invalidate();
 								// The start vertex is never removed, so the vertex count never
@@ -138,7 +138,7 @@ namespace MiviTro.Professional.ActionUtilities
 								ent.Update();
 								ent.Invalidate();
 							}
-							else if (string.Compare((string)obj, "Arc") == 0)
+							else if (string.Compare((string)userReply, "Arc") == 0)
 							{
 								// Arc mode loops until Line, Close, a cancel, or an unrecognised
 								// reply. Line and the non-vertex replies only leave arc mode; a
@@ -153,28 +153,28 @@ namespace MiviTro.Professional.ActionUtilities
 									// The keyword compared below must match this spelling exactly,
 									// "Tangetial", or the branch is never reached.
 									Document.ActionUtility.SetAcceptedStringValues(new string[7] { "Angle;A;a", "CEnter;CE;ce", "Close;C;c", "Line;L;l", "Radius;R;r", "Tangetial;T;t", "Undo;U;u" });
-									obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut));
+									userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut));
 									Prompt(null);
 
-									if (obj == null)
+									if (userReply == null)
 									{
 										exitFromLoop = true;
 										break;
 									}
 
-									if (obj is gPoint)
+									if (userReply is gPoint)
 									{
 										Prompt("Specify End Point of Arc:");
-										obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineSecondArcPt(vertices.Last().AsgPoint(), (gPoint)obj, vertices, Document.ActiveLayOut));
+										userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineSecondArcPt(vertices.Last().AsgPoint(), (gPoint)userReply, vertices, Document.ActiveLayOut));
 										Prompt(null);
-										if (obj == null)
+										if (userReply == null)
 										{
 											exitFromLoop = true;
 											break;
 										}
-										if (obj is Vertex)
+										if (userReply is Vertex)
 										{
-											Vertex vert2 = obj as Vertex;
+											Vertex vert2 = userReply as Vertex;
 											// The bulge describes the segment that leaves a
 											// vertex, so it is stored on the previous last vertex
 											// before the arc end is appended. The appended copy
@@ -191,9 +191,9 @@ namespace MiviTro.Professional.ActionUtilities
 										else
 											break;
 									}
-									else if (obj is string)
+									else if (userReply is string)
 									{
-										if (string.Compare((string)obj, "Close") == 0)
+										if (string.Compare((string)userReply, "Close") == 0)
 										{
 											closed = true;
 											ent.Flag = VdConstPlineFlag.PlFlagCLOSE;
@@ -204,7 +204,7 @@ namespace MiviTro.Professional.ActionUtilities
 											Document.ActionDrawFigure(ent);
 											break;
 										}
-										else if (string.Compare((string)obj, "Undo") == 0)
+										else if (string.Compare((string)userReply, "Undo") == 0)
 										{
 											ent.Invalidate();
 											if (vertices.Count > 1)
@@ -213,35 +213,35 @@ namespace MiviTro.Professional.ActionUtilities
 											ent.Update();
 											ent.Invalidate();
 										}
-										else if (string.Compare((string)obj, "Line") == 0)
+										else if (string.Compare((string)userReply, "Line") == 0)
 										{
 											break;
 										}
-										else if (string.Compare((string)obj, "CEnter") == 0)
+										else if (string.Compare((string)userReply, "CEnter") == 0)
 										{
 											Prompt("Specify center point of arc:");
-											obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut));
+											userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut));
 											Prompt(null);
 
-											if (obj == null)
+											if (userReply == null)
 											{
 												exitFromLoop = true;
 												break;
 											}
 
-											if (obj is gPoint)
+											if (userReply is gPoint)
 											{
 												Prompt("Specify End Point of Arc:");
-												obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtCenter(vertices.Last().AsgPoint(), (gPoint)obj, vertices, Document.ActiveLayOut));
+												userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtCenter(vertices.Last().AsgPoint(), (gPoint)userReply, vertices, Document.ActiveLayOut));
 												Prompt(null);
-												if (obj == null)
+												if (userReply == null)
 												{
 													exitFromLoop = true;
 													break;
 												}
-												if (obj is Vertex)
+												if (userReply is Vertex)
 												{
-													Vertex vert2 = obj as Vertex;
+													Vertex vert2 = userReply as Vertex;
 													vertices.Last().Bulge = vert2.Bulge;
 													vertices.Add(new Vertex(vert2));
 													ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
@@ -256,36 +256,36 @@ namespace MiviTro.Professional.ActionUtilities
 											else
 												break;
 										}
-										else if (string.Compare((string)obj, "Angle") == 0)
+										else if (string.Compare((string)userReply, "Angle") == 0)
 										{
 											Prompt("Specify Included Angle of Arc:");
 											// REFPOINTANGLE makes the action return the included
 											// angle as a double, not a point.
-											obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut), BaseAction.valueType.REFPOINTANGLE);
+											userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut), BaseAction.valueType.REFPOINTANGLE);
 											Prompt(null);
 
-											if (obj == null)
+											if (userReply == null)
 											{
 												exitFromLoop = true;
 												break;
 											}
 
-											if (obj is double)
+											if (userReply is double)
 											{
-												double ang = (double)obj;
+												double ang = (double)userReply;
 												Prompt("Specify End Point of Arc or [CEnter,Radius]:");
 												Document.ActionUtility.SetAcceptedStringValues(new string[2] { "CEnter;CE;ce", "Radius;R;r" });
-												obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtAngle(vertices.Last().AsgPoint(), ang, vertices, Document.ActiveLayOut));
+												userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtAngle(vertices.Last().AsgPoint(), ang, vertices, Document.ActiveLayOut));
 												Prompt(null);
-												if (obj == null)
+												if (userReply == null)
 												{
 													exitFromLoop = true;
 													break;
 												}
 
-												if (obj is Vertex)
+												if (userReply is Vertex)
 												{
-													Vertex vert2 = obj as Vertex;
+													Vertex vert2 = userReply as Vertex;
 
 													vertices.Last().Bulge = vert2.Bulge;
 
@@ -296,23 +296,23 @@ namespace MiviTro.Professional.ActionUtilities
 													if (!opaque)
 														Document.ActionDrawFigure(ent);
 												}
-												else if (obj is string)
+												else if (userReply is string)
 												{
-													if (string.Compare((string)obj, "CEnter") == 0)
+													if (string.Compare((string)userReply, "CEnter") == 0)
 													{
 														Prompt("Specify center point of arc:");
-														obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtAngle_Center(vertices.Last().AsgPoint(), ang, vertices, Document.ActiveLayOut));
+														userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtAngle_Center(vertices.Last().AsgPoint(), ang, vertices, Document.ActiveLayOut));
 														Prompt(null);
 
-														if (obj == null)
+														if (userReply == null)
 														{
 															exitFromLoop = true;
 															break;
 														}
 
-														if (obj is Vertex)
+														if (userReply is Vertex)
 														{
-															Vertex vert2 = obj as Vertex;
+															Vertex vert2 = userReply as Vertex;
 															vertices.Last().Bulge = vert2.Bulge;
 
 															vertices.Add(new Vertex(vert2));
@@ -325,37 +325,37 @@ namespace MiviTro.Professional.ActionUtilities
 														else
 															break;
 													}
-													else if (obj is string)
+													else if (userReply is string)
 													{
-														if (string.Compare((string)obj, "Radius") == 0)
+														if (string.Compare((string)userReply, "Radius") == 0)
 														{
 															Prompt("Specify radius of arc:");
 															// REFPOINTDISTANCE makes the action return a
 															// distance as a double, used here as the arc radius.
-															obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut), BaseAction.valueType.REFPOINTDISTANCE);
+															userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut), BaseAction.valueType.REFPOINTDISTANCE);
 															Prompt(null);
 
-															if (obj == null)
+															if (userReply == null)
 															{
 																exitFromLoop = true;
 																break;
 															}
 
-															if (obj is double)
+															if (userReply is double)
 															{
-																double distance = (double)obj;
+																double distance = (double)userReply;
 																Prompt("Specify direction of chord for arc:");
-																obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtAngle_Radius_Direction(vertices.Last().AsgPoint(), ang, distance, vertices, Document.ActiveLayOut));
+																userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtAngle_Radius_Direction(vertices.Last().AsgPoint(), ang, distance, vertices, Document.ActiveLayOut));
 																Prompt(null);
-																if (obj == null)
+																if (userReply == null)
 																{
 																	exitFromLoop = true;
 																	break;
 																}
 
-																if (obj is Vertex)
+																if (userReply is Vertex)
 																{
-																	Vertex vert2 = obj as Vertex;
+																	Vertex vert2 = userReply as Vertex;
 
 																	vertices.Last().Bulge = vert2.Bulge;
 
@@ -378,34 +378,34 @@ namespace MiviTro.Professional.ActionUtilities
 											else
 												break;
 										}
-										else if (string.Compare((string)obj, "Radius") == 0)
+										else if (string.Compare((string)userReply, "Radius") == 0)
 										{
 											Prompt("Specify radius of arc: ");
-											obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut), BaseAction.valueType.REFPOINTDISTANCE);
+											userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut), BaseAction.valueType.REFPOINTDISTANCE);
 											Prompt(null);
 
-											if (obj == null)
+											if (userReply == null)
 											{
 												exitFromLoop = true;
 												break;
 											}
 
-											if (obj is double)
+											if (userReply is double)
 											{
-												double rad = (double)obj;
+												double rad = (double)userReply;
 												Prompt("Specify endpoint of arc or [Angle]:");
 												Document.ActionUtility.SetAcceptedStringValues(new string[1] { "Angle;A;a" });
-												obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtRadius(vertices.Last().AsgPoint(), rad, vertices, Document.ActiveLayOut));
+												userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtRadius(vertices.Last().AsgPoint(), rad, vertices, Document.ActiveLayOut));
 												Prompt(null);
-												if (obj == null)
+												if (userReply == null)
 												{
 													exitFromLoop = true;
 													break;
 												}
 
-												if (obj is Vertex)
+												if (userReply is Vertex)
 												{
-													Vertex vert2 = obj as Vertex;
+													Vertex vert2 = userReply as Vertex;
 
 													vertices.Last().Bulge = vert2.Bulge;
 
@@ -416,28 +416,28 @@ namespace MiviTro.Professional.ActionUtilities
 													if (!opaque)
 														Document.ActionDrawFigure(ent);
 												}
-												else if (obj is string)
+												else if (userReply is string)
 												{
 
-													if (string.Compare((string)obj, "Angle") == 0)
+													if (string.Compare((string)userReply, "Angle") == 0)
 													{
 														Prompt("Specify Included Angle of Arc: ");
-														obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut), BaseAction.valueType.REFPOINTANGLE);
+														userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut), BaseAction.valueType.REFPOINTANGLE);
 														Prompt(null);
-														if (obj == null)
+														if (userReply == null)
 														{
 															exitFromLoop = true;
 															break;
 														}
-														if (obj is double)
+														if (userReply is double)
 														{
-															double ang = (double)obj;
+															double ang = (double)userReply;
 															Prompt("Specify direction of chord for arc:");
-															obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtAngle_Radius_Direction(vertices.Last().AsgPoint(), ang, rad, vertices, Document.ActiveLayOut));
+															userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtAngle_Radius_Direction(vertices.Last().AsgPoint(), ang, rad, vertices, Document.ActiveLayOut));
 															Prompt(null);
-															if (obj != null && obj is Vertex)
+															if (userReply != null && userReply is Vertex)
 															{
-																Vertex vert2 = obj as Vertex;
+																Vertex vert2 = userReply as Vertex;
 																Vertex prev = vertices.Last();
 
 																// The pick only gives the chord direction, so the
@@ -481,7 +481,7 @@ namespace MiviTro.Professional.ActionUtilities
 											else
 												break;
 										}
-										else if (string.Compare((string)obj, "Tangetial") == 0)
+										else if (string.Compare((string)userReply, "Tangetial") == 0)
 										{
 											// A tangent arc needs an incoming segment to take its
 											// direction from, so it is offered only after at least
@@ -489,16 +489,16 @@ namespace MiviTro.Professional.ActionUtilities
 											if (vertices.Count > 1)
 											{
 												Prompt("Specify End Point of Arc:");
-												obj = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtTangetial(vertices, Document.ActiveLayOut));
+												userReply = Document.ActionUtility.getUserActionEntity(new CommandActions.ActionPolyLineEndArcPtTangetial(vertices, Document.ActiveLayOut));
 												Prompt(null);
-												if (obj == null)
+												if (userReply == null)
 												{
 													exitFromLoop = true;
 													break;
 												}
-												if (obj is Vertex)
+												if (userReply is Vertex)
 												{
-													Vertex vert2 = obj as Vertex;
+													Vertex vert2 = userReply as Vertex;
 													vertices.Last().Bulge = vert2.Bulge;
 													vertices.Add(new Vertex(vert2));
 													ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
@@ -660,17 +660,17 @@ namespace MiviTro.Professional.ActionUtilities
 				{
 					//prompt for start point on active layout
 					Prompt("Specify Start Point:");
-					object obj = Document.ActionUtility.getUserPoint();
+					object startPointReply = Document.ActionUtility.getUserPoint();
 					Prompt(null);
-					p1 = obj as gPoint;
+					p1 = startPointReply as gPoint;
 				}
 				if (p1 != null)
 				{
 					vertices.Add(p1);
 					Prompt("Specify Second Point:");
-					object obj2 = Document.ActionUtility.getUserRefPoint(p1);
+					object secondPointReply = Document.ActionUtility.getUserRefPoint(p1);
 					Prompt(null);
-					gPoint p2 = obj2 as gPoint;
+					gPoint p2 = secondPointReply as gPoint;
 					if (p2 != null)
 					{
 						vertices.Add(p2);
@@ -685,22 +685,22 @@ namespace MiviTro.Professional.ActionUtilities
 
 							Prompt("Specify Next Point or [Close,Undo]:");
 							Document.ActionUtility.SetAcceptedStringValues(new string[2] { "Close;C;c", "Undo;U;u" });
-							object obj = Document.ActionUtility.getUserActionEntity(new ActionSpLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut, flag));
+							object nextPointReply = Document.ActionUtility.getUserActionEntity(new ActionSpLine(vertices.Last().AsgPoint(), vertices, Document.ActiveLayOut, flag));
 							Prompt(null);
 
 							// A cancel keeps the points gathered so far, and a spline is still
 							// created from them.
-							if (obj == null)
+							if (nextPointReply == null)
 								break;
 
-							if (obj is gPoint)
+							if (nextPointReply is gPoint)
 							{
-								gPoint vert2 = obj as gPoint;
+								gPoint vert2 = nextPointReply as gPoint;
 								vertices.Add(vert2);
 							}
-							else if (obj is string)
+							else if (nextPointReply is string)
 							{
-								if (string.Compare((string)obj, "Close") == 0)
+								if (string.Compare((string)nextPointReply, "Close") == 0)
 								{
 									closed = true;
 									if (flag == VdConstSplineFlag.SFlagFITTING)
@@ -712,9 +712,9 @@ namespace MiviTro.Professional.ActionUtilities
 									}
 									break;
 								}
-								else if (obj is string)
+								else if (nextPointReply is string)
 								{
-									if (string.Compare((string)obj, "Undo") == 0)
+									if (string.Compare((string)nextPointReply, "Undo") == 0)
 									{
 										if (vertices.Count > 1)
 											vertices.RemoveAt(vertices.Count - 1);
@@ -830,12 +830,12 @@ namespace MiviTro.Professional.ActionUtilities
 			// The second argument is the default reply, "Fitting", shown in angle brackets in the
 			// prompt.
 			Document.ActionUtility.SetAcceptedStringValues(new string[3] { "Fitting;F;f", "Quadratic;Q;q", "Controlpoints;C;c" }, "Fitting");
-			object obj = Document.ActionUtility.getUserPoint();
+			object splineTypeReply = Document.ActionUtility.getUserPoint();
 			Prompt(null);
 
-			if (obj is string)
+			if (splineTypeReply is string)
 			{
-				string opt = obj as string;
+				string opt = splineTypeReply as string;
 				if ((opt == null) || (opt == ""))
 					return false;
 
@@ -851,8 +851,8 @@ namespace MiviTro.Professional.ActionUtilities
 				}
 
 			}
-			else if (obj is gPoint)
-				return CmdSpline(obj, VdConstSplineFlag.SFlagFITTING);
+			else if (splineTypeReply is gPoint)
+				return CmdSpline(splineTypeReply, VdConstSplineFlag.SFlagFITTING);
 			// An unrecognised reply or a cancel returns false without raising an action event.
 			return false;
 		}
