@@ -679,13 +679,13 @@ namespace MiviTro.Professional.ActionUtilities
 						
 							this.Prompt("Justification (Top , Middle , Bottom):");
 							this.Document.ActionUtility.SetAcceptedStringValues (new string [] {"Top;T;t","Middle;M;m","Bottom;B;b"},null);
-							object str = Document.ActionUtility.getUserString();
+							object justificationReply = Document.ActionUtility.getUserString();
 							this.Prompt(null);
-							if(str is string && string.Compare((string)str , "Top") == 0)
+							if(justificationReply is string && string.Compare((string)justificationReply , "Top") == 0)
 								cml.Justification = MiviTro.Professional.Constants.VdConstMultilineJustification.Top;
-							else if(str is string && string.Compare((string)str , "Middle") == 0)
+							else if(justificationReply is string && string.Compare((string)justificationReply , "Middle") == 0)
 								cml.Justification = MiviTro.Professional.Constants.VdConstMultilineJustification.Middle;
-							else if(str is string && string.Compare((string)str , "Bottom") == 0)
+							else if(justificationReply is string && string.Compare((string)justificationReply , "Bottom") == 0)
 								cml.Justification = MiviTro.Professional.Constants.VdConstMultilineJustification.Bottom;
 
 						}
