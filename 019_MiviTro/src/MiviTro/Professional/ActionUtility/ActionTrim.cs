@@ -173,8 +173,8 @@ namespace MiviTro.Professional.ActionUtility
                 var code = Layout.Document.ActionWaitToFinish(action, true);
                 if (code == StatusCode.Success)
                 {
-                    var obj = action.Value;
-                    if (obj is gPoint)
+                    var pickedValue = action.Value;
+                    if (pickedValue is gPoint)
                     {
                         retfig = Layout.getFilterSelect(action, locklayerMethod, MiviTro.Professional.Constants.VdConstFilterFig.FILTERFIG_GETEPOINTNTITY);
                         if (retfig == null)
@@ -187,7 +187,7 @@ namespace MiviTro.Professional.ActionUtility
                         // and OneClick is false.
                         continue;
                     }
-                    else if (obj is string)
+                    else if (pickedValue is string)
                     {
                         ret = ((string)action.Value);
                         retfig = null;

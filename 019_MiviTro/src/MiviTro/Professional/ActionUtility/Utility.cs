@@ -617,8 +617,8 @@ namespace MiviTro.Professional.ActionUtility
                 Layout.ActionAdd(action);
                 if (Layout.Document.ActionWaitToFinish(action) == StatusCode.Success)
                 {
-                    var temp = action.Value;
-                    if (temp is gPoint)
+                    var pickedValue = action.Value;
+                    if (pickedValue is gPoint)
                     {
                         retfig = mLayout.getFilterSelect(action, locklayerMethod, VdConstFilterFig.FILTERFIG_GETEPOINTNTITY);
                         if (retfig == null)
@@ -626,7 +626,7 @@ namespace MiviTro.Professional.ActionUtility
                         retpt = (action.Value as gPoint);
                         err = "";
                     }
-                    else if (temp is string)
+                    else if (pickedValue is string)
                     {
                         err = (string)action.Value;
                         retfig = null;
