@@ -268,7 +268,7 @@ namespace MiviTro.Professional.ActionUtilities
 						mDimType = VdConstDimType.dim_Rotated;
 						mDimTypeString = "Vertical";
 						// This is pi/2 radians, the rotation used for vertical dimensions.
-						mDimRotation = 1.5707963267948;
+						mDimRotation = Globals.HALF_PI;
 						break;
 				}
 			}
@@ -283,7 +283,7 @@ namespace MiviTro.Professional.ActionUtilities
 							// Only rotations of exactly 0 or pi/2 update the label; any other
 							// rotation keeps the previous string.
 							if (mDimRotation == 0) mDimTypeString = "Horizontal";
-							else if (Globals.AreEqualAngle(mDimRotation, 1.5707963267948)) mDimTypeString = "Vertical";
+							else if (Globals.AreEqualAngle(mDimRotation, Globals.HALF_PI)) mDimTypeString = "Vertical";
 							break;
 						case VdConstDimType.dim_Aligned:
 							mDimTypeString = "Aligned";
@@ -309,7 +309,7 @@ namespace MiviTro.Professional.ActionUtilities
 								case "Vertical":
 									mDimType = VdConstDimType.dim_Rotated;
 									mDimTypeString = "Vertical";
-									mDimRotation = 1.5707963267948;
+									mDimRotation = Globals.HALF_PI;
 									break;
 								case "Horizontal":
 									mDimType = VdConstDimType.dim_Rotated;
@@ -492,7 +492,7 @@ namespace MiviTro.Professional.ActionUtilities
 								break;
 							case "V":
 								AutoRotated = false;
-								mDimRotationFrozen = 1.5707963267948;
+								mDimRotationFrozen = Globals.HALF_PI;
 								break;
 							case "H":
 								mDimRotationFrozen = 0.0;
@@ -552,7 +552,7 @@ namespace MiviTro.Professional.ActionUtilities
 							// Each stacked dimension moves perpendicular to the dimension
 							// direction by text height plus twice the text gap. For TextHeight 2.5
 							// and TextDist 0.5 the step is 3.5 units.
-							mFirstDimPositionPoint = mFirstDimPositionPoint.Polar(mDimRotation + 1.5707963267948, rotationOffset);
+							mFirstDimPositionPoint = mFirstDimPositionPoint.Polar(mDimRotation + Globals.HALF_PI, rotationOffset);
 						}
 						mMovingDims++;
 					}
@@ -596,7 +596,7 @@ namespace MiviTro.Professional.ActionUtilities
 						if (mMovingDims > 0) mSecondDimDefPoint.CopyFrom(dimDefPoints[mMovingDims - 1]);
 						// Shifts the stack offset back by the same distance it was advanced, so
 						// the next stacked dimension takes the undone one's place.
-						if (isStack) mFirstDimPositionPoint = mFirstDimPositionPoint.Polar(mDimRotation - 1.5707963267948, rotationOffset);
+						if (isStack) mFirstDimPositionPoint = mFirstDimPositionPoint.Polar(mDimRotation - Globals.HALF_PI, rotationOffset);
 						dimDefPoints.RemoveLast();
 					}
 				}
@@ -623,12 +623,12 @@ namespace MiviTro.Professional.ActionUtilities
 				{
 					vdDimension dim = AddDim(Document.ActiveLayOut, mFirstDimDefPoint, mSecondDimDefPoint, mFirstDimPositionPoint, mDimRotationFrozen, VdConstDimType.dim_Rotated);
 					rotationOffset = (dim.TextHeight + (dim.TextDist * 2.0));
-					mFirstDimPositionPoint = mFirstDimPositionPoint.Polar(mDimRotationFrozen + 1.5707963267948, rotationOffset);
+					mFirstDimPositionPoint = mFirstDimPositionPoint.Polar(mDimRotationFrozen + Globals.HALF_PI, rotationOffset);
 					foreach (gPoint P in moredims)
 					{
 						mSecondDimDefPoint.CopyFrom(P);
 						AddDim(Document.ActiveLayOut, mFirstDimDefPoint, mSecondDimDefPoint, mFirstDimPositionPoint, mDimRotationFrozen, VdConstDimType.dim_Rotated);
-						mFirstDimPositionPoint = mFirstDimPositionPoint.Polar(mDimRotationFrozen + 1.5707963267948, rotationOffset);
+						mFirstDimPositionPoint = mFirstDimPositionPoint.Polar(mDimRotationFrozen + Globals.HALF_PI, rotationOffset);
 					}
 				}
 			}

@@ -100,9 +100,9 @@ namespace MiviTro.Professional.ActionUtilities
 				if (side == null) goto E_Quit;
 				// When the side was typed rather than picked, the parsed value is treated as a
 				// direction and negated; a picked point instead gives a normal at the picked angle
-				// minus a quarter turn (1.5707963267948 radians).
+				// minus a quarter turn (Globals.HALF_PI).
 				if (sc.IsParsed) dir = new Vector(side * -1.0);
-				else dir = new Vector(org.GetAngle(side) - 1.5707963267948);
+				else dir = new Vector(org.GetAngle(side) - Globals.HALF_PI);
 			}
 			else
 			{
@@ -874,7 +874,7 @@ namespace MiviTro.Professional.ActionUtilities
 				if(p2 == null) goto E_Quit;
 				// The visible-side pick gives a direction a quarter turn counterclockwise of the
 				// origin-to-pick angle, opposite to the offset used in CmdSlice.
-				dir = new Vector(p1.GetAngle(p2) + 1.5707963267948);
+				dir = new Vector(p1.GetAngle(p2) + Globals.HALF_PI);
 
 			}
 			else

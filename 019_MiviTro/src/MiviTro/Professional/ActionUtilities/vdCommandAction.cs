@@ -528,7 +528,7 @@ namespace MiviTro.Professional.ActionUtilities
 
                     double angle = Globals.GetAngle(tmpLine.StartPoint, tmpLine.EndPoint);
                     // A quarter turn in radians, so Polar offsets the line sideways by rad.
-                    angle += 1.5707963267948;//increase with 90 degrees
+                    angle += Globals.HALF_PI;//increase with 90 degrees
                     gPoint tmpPoint1 = tmpLine.StartPoint.Polar(angle, rad);//the offseted line
                     gPoint tmpPoint2 = tmpLine.EndPoint.Polar(angle, rad);//the offseted line
                     // A tangent circle's centre lies on a line offset by rad and on a circle
@@ -542,7 +542,7 @@ namespace MiviTro.Professional.ActionUtilities
                     if (res2 != null) insertpoints.Add(new gPoint(res2));
 
                     //do the same for -90degrees before
-                    angle += 3.1415926535898;
+                    angle += Globals.PI;
                     tmpPoint1 = tmpLine.StartPoint.Polar(angle, rad);//the offseted line
                     tmpPoint2 = tmpLine.EndPoint.Polar(angle, rad);//the offseted line
                     Globals.IntersectionLC2D(tmpPoint1, tmpPoint2, tmpCircle.Center, tmpCircle.Radius + rad, res1, res2);//insertpoint can be the result of Intersection between offset-line and a circle with the same center and Radius+rad
@@ -663,9 +663,9 @@ namespace MiviTro.Professional.ActionUtilities
                     if (tmpLine1 == null || tmpLine2 == null) goto FAIL;
 
                     double angle1 = Globals.GetAngle(tmpLine1.StartPoint, tmpLine1.EndPoint);
-                    angle1 += 1.5707963267948;//increase with 90 degrees
+                    angle1 += Globals.HALF_PI;//increase with 90 degrees
                     double angle2 = Globals.GetAngle(tmpLine2.StartPoint, tmpLine2.EndPoint);
-                    angle2 += 1.5707963267948;//increase with 90 degrees
+                    angle2 += Globals.HALF_PI;//increase with 90 degrees
                     gPoint stpline1 = tmpLine1.StartPoint.Polar(angle1, rad);//the offseted line
                     gPoint endline1 = tmpLine1.EndPoint.Polar(angle1, rad);//the offseted line
                     gPoint stpline2 = tmpLine2.StartPoint.Polar(angle2, rad);//the offseted line
@@ -676,7 +676,7 @@ namespace MiviTro.Professional.ActionUtilities
                     if (res1 != null) insertpoints.Add(new gPoint(res1));
 
                     // A half turn moves the offset of the first line to its other side.
-                    angle1 += 3.1415926535898;//increase with 180 degrees
+                    angle1 += Globals.PI;//increase with 180 degrees
                     stpline1 = tmpLine1.StartPoint.Polar(angle1, rad);//the offseted line
                     endline1 = tmpLine1.EndPoint.Polar(angle1, rad);//the offseted line
                     stpline2 = tmpLine2.StartPoint.Polar(angle2, rad);//the offseted line
@@ -686,7 +686,7 @@ namespace MiviTro.Professional.ActionUtilities
 
                     // The second line is moved to its other side; together with the earlier flip
                     // this gives the third side combination.
-                    angle2 += 3.1415926535898;//increase with 180 degrees
+                    angle2 += Globals.PI;//increase with 180 degrees
                     gPoint tmppt1 = tmpLine1.StartPoint.Polar(angle1, rad);//the offseted line
                     endline1 = tmpLine1.EndPoint.Polar(angle1, rad);//the offseted line
                     gPoint tmppt2 = tmpLine2.StartPoint.Polar(angle2, rad);//the offseted line
@@ -696,7 +696,7 @@ namespace MiviTro.Professional.ActionUtilities
 
                     // Turning the first line back pairs its original side with the flipped second
                     // line.
-                    angle1 -= 3.1415926535898;//decrease with 180 degrees
+                    angle1 -= Globals.PI;//decrease with 180 degrees
                     gPoint tmppt3 = tmpLine1.StartPoint.Polar(angle1, rad);//the offseted line
                     endline1 = tmpLine1.EndPoint.Polar(angle1, rad);//the offseted line
                     gPoint tmppt4 = tmpLine2.StartPoint.Polar(angle2, rad);//the offseted line

@@ -68,7 +68,7 @@ namespace MiviTro.Professional.CommandActions
                 // hold.
                 if (dim.LinePosition.x < B.LowerRight.x || dim.LinePosition.x > B.UpperLeft.x)
                 {
-                    rotation = 1.5707963267948;
+                    rotation = Globals.HALF_PI;
                 }
                 if (dim.LinePosition.y < B.LowerRight.y || dim.LinePosition.y > B.UpperLeft.y)
                     rotation = 0;
@@ -100,7 +100,7 @@ namespace MiviTro.Professional.CommandActions
                 B.AddPoint(dim.DefPoint2);
                 if (dim.LinePosition.x < B.LowerRight.x || dim.LinePosition.x > B.UpperLeft.x)
                 {
-                    rot = 1.5707963267948;
+                    rot = Globals.HALF_PI;
                 }
                 if (dim.LinePosition.y < B.LowerRight.y || dim.LinePosition.y > B.UpperLeft.y) 
                     rot = 0;
@@ -154,7 +154,7 @@ namespace MiviTro.Professional.CommandActions
                         isAutoRotated = false;
                         return true;
                     case "vertical":
-                        dim.Rotation = 1.5707963267948;
+                        dim.Rotation = Globals.HALF_PI;
                         isAutoRotated = false;
                         dim.dimType = VdConstDimType.dim_Rotated;
                         return true;

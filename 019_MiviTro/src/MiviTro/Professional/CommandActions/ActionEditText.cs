@@ -86,7 +86,7 @@ namespace MiviTro.Professional.CommandActions
                 left = EditText.Style.GrTextStyle.GetBaseTextBox(tmpstring).Width;
             }
             MIN = MIN.Polar(0, left);
-            MAX = MIN.Polar(1.5707963267948, height + height / 5);
+            MAX = MIN.Polar(Globals.HALF_PI, height + height / 5);
 
             connectionPointPolyline.VertexList.Add(MIN.Polar(0, -height / 10));
             connectionPointPolyline.VertexList.Add(MIN.Polar(0, height / 10));

@@ -627,12 +627,12 @@ public class ActionMText2 : BaseAction
               height = txt.Height;
           }
     	   // The caret starts a fifth of the text height below the baseline and rises height + 2/5
-    	   // height, so it reaches a fifth above and a fifth below the glyphs. 1.5707963267948 is
+    	   // height, so it reaches a fifth above and a fifth below the glyphs. Globals.HALF_PI is
     	   // π/2, straight up.
-    	   spoint = startpoint.Polar(1.5707963267948, -height / 5);
+    	   spoint = startpoint.Polar(Globals.HALF_PI, -height / 5);
 
           double textwidth = 0;
-          double angle = 1.5707963267948;
+          double angle = Globals.HALF_PI;
 
           if (txt != null)
           {
@@ -644,7 +644,7 @@ public class ActionMText2 : BaseAction
               {
                   // With an oblique angle the caret leans by half that angle, matching slanted
                   // glyphs.
-                  angle = 1.5707963267948 - Globals.DegreesToRadians(txt.ObliqueAngle) / 2;
+                  angle = Globals.HALF_PI - Globals.DegreesToRadians(txt.ObliqueAngle) / 2;
               }
           }
           spoint = spoint.Polar(0, textwidth);

@@ -55,11 +55,11 @@ namespace MiviTro.Professional.CommandActions
 							{
 								// For an arc segment the snap angle is the tangent, 90 degrees
 								// from the radius, measured at the end point in the direction of travel.
-								Render.SnapAngle = Globals.FixAngle(ptcenter.GetAngle(ptLast) - 1.5707963267948);
+								Render.SnapAngle = Globals.FixAngle(ptcenter.GetAngle(ptLast) - Globals.HALF_PI);
 							}
 							else
 							{
-								Render.SnapAngle = Globals.FixAngle(ptcenter.GetAngle(ptLast) + 1.5707963267948);
+								Render.SnapAngle = Globals.FixAngle(ptcenter.GetAngle(ptLast) + Globals.HALF_PI);
 							}
 
 						}

@@ -28,7 +28,7 @@ namespace MiviTro.Professional.CommandActions
             {
                 // On an arc the tangent at the last vertex is 90 degrees from its radius; on a
                 // straight segment it is the segment direction.
-                angle = ptcenter.GetAngle(ptLast) + 1.5707963267948;
+                angle = ptcenter.GetAngle(ptLast) + Globals.HALF_PI;
             }
             else
             {
@@ -76,8 +76,8 @@ namespace MiviTro.Professional.CommandActions
             // The center is where the chord bisector meets the normal to the tangent at the start
             // point.
             gPoint onArc1 = gPoint.MidPoint(ReferencePoint, newPosition);
-            gPoint onArc2 = ReferencePoint.Polar(angle + 1.5707963267948, 1.0);
-            gPoint onArc3 = onArc1.Polar(ReferencePoint.GetAngle(newPosition) + 1.5707963267948, 1.0);
+            gPoint onArc2 = ReferencePoint.Polar(angle + Globals.HALF_PI, 1.0);
+            gPoint onArc3 = onArc1.Polar(ReferencePoint.GetAngle(newPosition) + Globals.HALF_PI, 1.0);
 
             // Parallel lines, for example when the cursor lies on the tangent line, give no center
             // and leave the previous bulge as it was.
@@ -88,7 +88,7 @@ namespace MiviTro.Professional.CommandActions
             bool direction = bulge >= 0;
             // With the chord within 180 degrees of the tangent, direction follows the bulge sign;
             // beyond it, direction is reversed.
-            if (incluedAngle <= 3.1415926535898)
+            if (incluedAngle <= Globals.PI)
             {
                 direction = false;
                 if (bulge >= 0) direction = true;

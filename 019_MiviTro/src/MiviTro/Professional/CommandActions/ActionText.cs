@@ -300,7 +300,7 @@ namespace MiviTro.Professional.CommandActions
                 left = text.Style.GrTextStyle.GetBaseTextBox(tmpstring).Width;
             }
             MIN = MIN.Polar(0, left);
-            MAX = MIN.Polar(1.5707963267948, height + height / 5);
+            MAX = MIN.Polar(Globals.HALF_PI, height + height / 5);
 			vdPolyline connectionPointPolyline = new vdPolyline();
             connectionPointPolyline.SetUnRegisterDocument(this.mLayout.Document);
             connectionPointPolyline.setDocumentDefaults();

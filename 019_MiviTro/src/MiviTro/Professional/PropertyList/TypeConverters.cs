@@ -119,7 +119,7 @@ namespace MiviTro.Professional.PropertyList
             // first Polar step runs along the rotation; the second turns by a quarter turn (pi/2,
             // about 1.5708 radians) for the height.
             gPoint p2 = p1.Polar(v.x, v.y);
-            p2 = p2.Polar(v.x + 1.5707963267948, v.z);
+            p2 = p2.Polar(v.x + Globals.HALF_PI, v.z);
             return new Box(p1, p2);
 
         }
