@@ -2052,7 +2052,7 @@ namespace MiviTro.Geometry
                 // Each segment's normal is its direction angle rotated by a quarter turn. The last
                 // point reuses the normal of the previous segment, so at least 2 points are
                 // required.
-                nrm[i] = new Vector(this[i].GetAngle(this[i + 1]) + 1.5707963267948);
+                nrm[i] = new Vector(this[i].GetAngle(this[i + 1]) + Globals.HALF_PI);
             }
 
             nrm[last] = nrm[last - 1];

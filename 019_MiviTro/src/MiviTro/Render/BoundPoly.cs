@@ -172,7 +172,7 @@ namespace MiviTro.Render
 			// For an inner boundary the walk keeps the smallest turning angle, so the search
 			// starts at a full turn; for the outer boundary it keeps the largest, so it starts at
 			// zero.
-			double minangle = 6.2831853071796;
+			double minangle = Globals.VD_TWOPI;
 			
 			if (isouter)
 				minangle = 0;
@@ -290,7 +290,7 @@ namespace MiviTro.Render
                 // For the outer boundary the ray starts outside the box on the right and points
                 // left, so the first curve hit lies on the outer outline.
                 raystart = new MiviTro.Geometry.gPoint(boundingbox.MidPoint.Polar(0, raylen));
-				rayangle = 3.1415926535898;
+				rayangle = Globals.PI;
 			}
 
 			vdCurve curve = RayTrace(raystart, raylen, rayangle, curves, document.MeterProgress, out intPoint, CancelActionKey);
@@ -611,7 +611,7 @@ namespace MiviTro.Render
 			mBounds.AddBox(arc.BoundingBox);
 			// Arcs whose end parameter exceeds a quarter turn are split at the mid angle into
 			// two arcs, so each piece spans less and the walk compares shorter pieces.
-			if (arc.getEndParam() > 1.5707963267948)
+			if (arc.getEndParam() > Globals.HALF_PI)
 			{
 				// FixAngle keeps the sweep positive when the arc crosses zero; for start 350°
 				// and end 30° the sweep is 40°, so the split angle is 10°.
@@ -704,8 +704,8 @@ namespace MiviTro.Render
 				a1.Radius = circle.Radius;
 				a2.Radius = circle.Radius;
 				a1.StartAngle = 0.0;
-				a1.EndAngle = 3.1415926535898;
-				a2.StartAngle = 3.1415926535898;
+				a1.EndAngle = Globals.PI;
+				a2.StartAngle = Globals.PI;
 				a2.EndAngle = 0.0;
 				mBounds.AddBox(a1.BoundingBox);
 				mBounds.AddBox(a2.BoundingBox);
