@@ -148,13 +148,13 @@ namespace MiviTro.SolidModel
                 double yy = point.y + RayNormal.y * t5;
                 double zz = point.z + RayNormal.z * t5;
 
-                int flag = PointInTriangle3D(xx, yy, zz, equality, checkonedges);
+                int hitKind = PointInTriangle3D(xx, yy, zz, equality, checkonedges);
 
                 // Edge hits are reported as double.MinValue before the inside test, so with
                 // checkonedges true an edge hit never returns a parameter.
-                if (flag == 2)
+                if (hitKind == 2)
                     return double.MinValue;
-                if (flag==1)
+                if (hitKind==1)
                 {
                     // Hits within equality of the start point are snapped to exactly 0 so callers
                     // can test for a start on the face.
