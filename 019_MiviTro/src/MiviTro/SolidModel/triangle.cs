@@ -277,8 +277,8 @@ namespace MiviTro.SolidModel
                 double nr1, ng1, nb1, nr2, ng2, nb2, nr3, ng3, nb3, dc;
                 tu1 = tu2 = tu3 = tv1 = tv2 = tv3 = du = 0;
                 nb3 = ng3 = nr3 = nb2 = ng2 = nr2 = nb1 = ng1 = nr1 = dc = 0;
-                bool flag1 = (onplaneflag & 1) == 1;
-                bool flag2 = (onplaneflag & 2) == 2;
+                bool t1OnCorner = (onplaneflag & 1) == 1;
+                bool t2OnCorner = (onplaneflag & 2) == 2;
 
                 // Sorting the two edge numbers so offs < offr cuts the cases to three; the points
                 // and corner flags are swapped with them so each still pairs with its edge.
@@ -290,9 +290,9 @@ namespace MiviTro.SolidModel
 
                     gPoint t = t1; t1 = t2; t2 = t;
 
-                    bool temp2 = flag1;
-                    flag1 = flag2;
-                    flag2 = temp2;
+                    bool temp2 = t1OnCorner;
+                    t1OnCorner = t2OnCorner;
+                    t2OnCorner = temp2;
                 }
                 
 
@@ -375,7 +375,7 @@ namespace MiviTro.SolidModel
                         
 						// When the cut point sits on a corner this piece would have zero area, so
 						// it is skipped.
-						if (!flag1)
+						if (!t1OnCorner)
 						{
 							tempObj=new triangle();
 							tempObj.owner=objrejected;
@@ -519,7 +519,7 @@ namespace MiviTro.SolidModel
 
                         
 
-                        if (!flag2)
+                        if (!t2OnCorner)
                         {
                             tempObj = new triangle();
                             tempObj.owner = objrejected;
@@ -658,7 +658,7 @@ namespace MiviTro.SolidModel
                         objrejected.vertexlist.Add(new MiviTro.Geometry.gPoint(p2));
                         _i2 = objrejected.vertexlist.Count * (i2 < 0 ? -1 : 1);
 
-                        if (!flag1)
+                        if (!t1OnCorner)
                         {
                             tempObj = new triangle();
                             tempObj.owner = objrejected;
@@ -805,8 +805,8 @@ namespace MiviTro.SolidModel
             double nr1, ng1, nb1, nr2, ng2, nb2, nr3, ng3, nb3, dc;
             tu1 = tu2 = tu3 = tv1 = tv2 = tv3 = du = 0;
             nb3 = ng3 = nr3 = nb2 = ng2 = nr2 = nb1 = ng1 = nr1 = dc = 0;
-            bool flag1 = (onplaneflag & 1) == 1;
-            bool flag2 = (onplaneflag & 2) == 2;
+            bool firstOnCorner = (onplaneflag & 1) == 1;
+            bool secondOnCorner = (onplaneflag & 2) == 2;
 
             if (_i1 > _i2)
             {
@@ -815,9 +815,9 @@ namespace MiviTro.SolidModel
                 _i2 = temp;
 
                 gPoint t = t1; t1 = t2; t2 = t;
-                bool temp2=flag1;
-                flag1=flag2;
-                flag2=temp2;
+                bool temp2=firstOnCorner;
+                firstOnCorner=secondOnCorner;
+                secondOnCorner=temp2;
             }
             triangle tempObj;
 
@@ -854,7 +854,7 @@ namespace MiviTro.SolidModel
                     _i1 = owner.AddVertex(t1);
                     _i2 = owner.AddVertex(t2);
                 }
-                if (!flag1)
+                if (!firstOnCorner)
                 {
                     tempObj = new triangle();
                     tempObj.owner = owner;
@@ -953,7 +953,7 @@ namespace MiviTro.SolidModel
                     _i1 = owner.AddVertex(t1);
                     _i2 = owner.AddVertex(t2);
                 }
-                if (!flag2)
+                if (!secondOnCorner)
                 {
                     tempObj = new triangle();
                     tempObj.owner = owner;
@@ -1050,7 +1050,7 @@ namespace MiviTro.SolidModel
                     _i1 = owner.AddVertex(t1);
                     _i2 = owner.AddVertex(t2);
                 }
-                if (!flag1)
+                if (!firstOnCorner)
                 {
                     tempObj = new triangle();
                     tempObj.owner = owner;
