@@ -42,7 +42,7 @@ namespace MiviTro.Professional.ActionUtilities
 			bool exitFromLoop = false;
 			// When a fill or a translucent pen is active, the per-step redraws below are skipped.
 			// The final draw after the loop still runs for any polyline with more than one vertex.
-			bool opaque = Document.ActiveHatchProperties.FillMode != VdConstFill.VdFillModeNone || Document.ActivePenColor.AlphaBlending != 255;
+			bool filledOrTranslucent = Document.ActiveHatchProperties.FillMode != VdConstFill.VdFillModeNone || Document.ActivePenColor.AlphaBlending != 255;
 			//prompt for start point on active layout
 			gPoint firstpt;
 			Prompt("Specify Start Point:");
@@ -111,8 +111,8 @@ namespace MiviTro.Professional.ActionUtilities
 							ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 							ent.Update();
 							Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-							// An opaque fill skips the incremental draw but keeps looping.
-							if (opaque)
+							// A fill or a translucent pen skips the incremental draw but keeps looping.
+							if (filledOrTranslucent)
 								continue;
 							Document.ActionDrawFigure(ent);
 						}
@@ -124,7 +124,7 @@ namespace MiviTro.Professional.ActionUtilities
 								ent.Flag = VdConstPlineFlag.PlFlagCLOSE;
 								ent.Update();
 								Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-								if (!opaque)
+								if (!filledOrTranslucent)
 									Document.ActionDrawFigure(ent);
 							}
 							else if (string.Compare((string)userReply, "Undo") == 0)
@@ -185,7 +185,7 @@ namespace MiviTro.Professional.ActionUtilities
 											ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 											ent.Update();
 											Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-											if (!opaque)
+											if (!filledOrTranslucent)
 												Document.ActionDrawFigure(ent);
 										}
 										else
@@ -199,7 +199,7 @@ namespace MiviTro.Professional.ActionUtilities
 											ent.Flag = VdConstPlineFlag.PlFlagCLOSE;
 											ent.Update();
 											Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-											if (opaque)
+											if (filledOrTranslucent)
 												break;
 											Document.ActionDrawFigure(ent);
 											break;
@@ -247,7 +247,7 @@ namespace MiviTro.Professional.ActionUtilities
 													ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 													ent.Update();
 													Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-													if (!opaque)
+													if (!filledOrTranslucent)
 														Document.ActionDrawFigure(ent);
 												}
 												else
@@ -293,7 +293,7 @@ namespace MiviTro.Professional.ActionUtilities
 													ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 													ent.Update();
 													Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-													if (!opaque)
+													if (!filledOrTranslucent)
 														Document.ActionDrawFigure(ent);
 												}
 												else if (userReply is string)
@@ -319,7 +319,7 @@ namespace MiviTro.Professional.ActionUtilities
 															ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 															ent.Update();
 															Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-															if (!opaque)
+															if (!filledOrTranslucent)
 																Document.ActionDrawFigure(ent);
 														}
 														else
@@ -363,7 +363,7 @@ namespace MiviTro.Professional.ActionUtilities
 																	ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 																	ent.Update();
 																	Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-																	if (!opaque)
+																	if (!filledOrTranslucent)
 																		Document.ActionDrawFigure(ent);
 																}
 																else
@@ -413,7 +413,7 @@ namespace MiviTro.Professional.ActionUtilities
 													ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 													ent.Update();
 													Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-													if (!opaque)
+													if (!filledOrTranslucent)
 														Document.ActionDrawFigure(ent);
 												}
 												else if (userReply is string)
@@ -463,7 +463,7 @@ namespace MiviTro.Professional.ActionUtilities
 																ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 																ent.Update();
 																Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-																if (!opaque)
+																if (!filledOrTranslucent)
 																	Document.ActionDrawFigure(ent);
 															}
 															else
@@ -504,7 +504,7 @@ namespace MiviTro.Professional.ActionUtilities
 													ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 													ent.Update();
 													Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
-													if (!opaque)
+													if (!filledOrTranslucent)
 														Document.ActionDrawFigure(ent);
 												}
 												else
