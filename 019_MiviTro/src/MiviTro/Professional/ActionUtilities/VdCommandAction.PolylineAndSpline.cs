@@ -174,14 +174,14 @@ namespace MiviTro.Professional.ActionUtilities
 										}
 										if (userReply is Vertex)
 										{
-											Vertex vert2 = userReply as Vertex;
+											Vertex arcEndVertex = userReply as Vertex;
 											// The bulge describes the segment that leaves a
 											// vertex, so it is stored on the previous last vertex
 											// before the arc end is appended. The appended copy
 											// carries the same bulge, and the next pass resets it
 											// to zero.
-											vertices.Last().Bulge = vert2.Bulge;
-											vertices.Add(new Vertex(vert2));
+											vertices.Last().Bulge = arcEndVertex.Bulge;
+											vertices.Add(new Vertex(arcEndVertex));
 											ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 											ent.Update();
 											Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
@@ -241,9 +241,9 @@ namespace MiviTro.Professional.ActionUtilities
 												}
 												if (userReply is Vertex)
 												{
-													Vertex vert2 = userReply as Vertex;
-													vertices.Last().Bulge = vert2.Bulge;
-													vertices.Add(new Vertex(vert2));
+													Vertex arcEndVertex = userReply as Vertex;
+													vertices.Last().Bulge = arcEndVertex.Bulge;
+													vertices.Add(new Vertex(arcEndVertex));
 													ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 													ent.Update();
 													Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
@@ -285,11 +285,11 @@ namespace MiviTro.Professional.ActionUtilities
 
 												if (userReply is Vertex)
 												{
-													Vertex vert2 = userReply as Vertex;
+													Vertex arcEndVertex = userReply as Vertex;
 
-													vertices.Last().Bulge = vert2.Bulge;
+													vertices.Last().Bulge = arcEndVertex.Bulge;
 
-													vertices.Add(new Vertex(vert2));
+													vertices.Add(new Vertex(arcEndVertex));
 													ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 													ent.Update();
 													Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
@@ -312,10 +312,10 @@ namespace MiviTro.Professional.ActionUtilities
 
 														if (userReply is Vertex)
 														{
-															Vertex vert2 = userReply as Vertex;
-															vertices.Last().Bulge = vert2.Bulge;
+															Vertex arcEndVertex = userReply as Vertex;
+															vertices.Last().Bulge = arcEndVertex.Bulge;
 
-															vertices.Add(new Vertex(vert2));
+															vertices.Add(new Vertex(arcEndVertex));
 															ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 															ent.Update();
 															Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
@@ -355,11 +355,11 @@ namespace MiviTro.Professional.ActionUtilities
 
 																if (userReply is Vertex)
 																{
-																	Vertex vert2 = userReply as Vertex;
+																	Vertex arcEndVertex = userReply as Vertex;
 
-																	vertices.Last().Bulge = vert2.Bulge;
+																	vertices.Last().Bulge = arcEndVertex.Bulge;
 
-																	vertices.Add(new Vertex(vert2));
+																	vertices.Add(new Vertex(arcEndVertex));
 																	ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 																	ent.Update();
 																	Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
@@ -405,11 +405,11 @@ namespace MiviTro.Professional.ActionUtilities
 
 												if (userReply is Vertex)
 												{
-													Vertex vert2 = userReply as Vertex;
+													Vertex arcEndVertex = userReply as Vertex;
 
-													vertices.Last().Bulge = vert2.Bulge;
+													vertices.Last().Bulge = arcEndVertex.Bulge;
 
-													vertices.Add(new Vertex(vert2));
+													vertices.Add(new Vertex(arcEndVertex));
 													ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 													ent.Update();
 													Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
@@ -437,7 +437,7 @@ namespace MiviTro.Professional.ActionUtilities
 															Prompt(null);
 															if (userReply != null && userReply is Vertex)
 															{
-																Vertex vert2 = userReply as Vertex;
+																Vertex arcEndVertex = userReply as Vertex;
 																Vertex prev = vertices.Last();
 
 																// The pick only gives the chord direction, so the
@@ -448,18 +448,18 @@ namespace MiviTro.Professional.ActionUtilities
 																// is 1, so the chord is 20. Math.Cos takes ang in
 																// radians.
 																double m1 = rad - rad * Math.Cos(ang / 2);
-																double m = 2 * m1 / vert2.Bulge;
-																double alpha = MiviTro.Geometry.Globals.GetAngle(prev, vert2);
+																double m = 2 * m1 / arcEndVertex.Bulge;
+																double alpha = MiviTro.Geometry.Globals.GetAngle(prev, arcEndVertex);
 
 																// The end lies m units from the previous vertex
 																// along the picked direction. It overwrites the
 																// returned vertex's coordinates but keeps its bulge.
 																gPoint end = prev.Polar(alpha, m);
-																vert2.CopyFrom(end);
+																arcEndVertex.CopyFrom(end);
 
-																vertices.Last().Bulge = vert2.Bulge;
+																vertices.Last().Bulge = arcEndVertex.Bulge;
 
-																vertices.Add(new Vertex(vert2));
+																vertices.Add(new Vertex(arcEndVertex));
 																ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 																ent.Update();
 																Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
@@ -498,9 +498,9 @@ namespace MiviTro.Professional.ActionUtilities
 												}
 												if (userReply is Vertex)
 												{
-													Vertex vert2 = userReply as Vertex;
-													vertices.Last().Bulge = vert2.Bulge;
-													vertices.Add(new Vertex(vert2));
+													Vertex arcEndVertex = userReply as Vertex;
+													vertices.Last().Bulge = arcEndVertex.Bulge;
+													vertices.Add(new Vertex(arcEndVertex));
 													ent.VertexList = vertices.GetTransformCopy(Document.User2WorldMatrix);
 													ent.Update();
 													Document.ActionLayout.Entities.AddBoxToExtents(ent.BoundingBox);
@@ -695,8 +695,8 @@ namespace MiviTro.Professional.ActionUtilities
 
 							if (nextPointReply is gPoint)
 							{
-								gPoint vert2 = nextPointReply as gPoint;
-								vertices.Add(vert2);
+								gPoint nextSplinePoint = nextPointReply as gPoint;
+								vertices.Add(nextSplinePoint);
 							}
 							else if (nextPointReply is string)
 							{
