@@ -1044,25 +1044,25 @@ namespace MiviTro.Geometry
                 return false;
             if (ReferenceEquals(this, other))
                 return true;
-            Vertexes items2 = other as Vertexes;
+            Vertexes otherVertexes = other as Vertexes;
 
-            if (items2 == null || items2.Count != this.Count)
+            if (otherVertexes == null || otherVertexes.Count != this.Count)
                 return false;
             // A precision of zero or below compares vertices with Equals. Otherwise they are
             // compared at the global decimal precision.
             if (Math.Max(0, Globals.CompareDecimalPrecision) == 0)
             {
-                for (int counter = 0; counter < items2.Count; counter++)
+                for (int counter = 0; counter < otherVertexes.Count; counter++)
                 {
-                    if (!this[counter].Equals(items2[counter]))
+                    if (!this[counter].Equals(otherVertexes[counter]))
                         return false;
                 }
             }
             else
             {
-                for (int counter = 0; counter < items2.Count; counter++)
+                for (int counter = 0; counter < otherVertexes.Count; counter++)
                 {
-                    if (!this[counter].AreEqual(items2[counter], Globals.CompareDecimalPrecision))
+                    if (!this[counter].AreEqual(otherVertexes[counter], Globals.CompareDecimalPrecision))
                         return false;
                 }
             }
