@@ -265,9 +265,9 @@ namespace MiviTro.Professional.ActionUtilities
                 if (selset is vdSelection)
                 {
                     //chamfer selset
-                    vdSelection selset2 = selset as vdSelection;
+                    vdSelection givenSelection = selset as vdSelection;
                     // The two-line branch returns here, so it never reaches the interactive loop.
-                    if(selset2.Count==2)
+                    if(givenSelection.Count==2)
                     {
                         //
                         // Chamfer 2 lines
@@ -275,8 +275,8 @@ namespace MiviTro.Professional.ActionUtilities
                         if (Document != null)
                             Document.UndoHistory.StoreUndoGroup(true, "chamfer");
 
-                        vdLine line1 = selset2[0] as vdLine;
-                        vdLine line2 = selset2[1] as vdLine;
+                        vdLine line1 = givenSelection[0] as vdLine;
+                        vdLine line2 = givenSelection[1] as vdLine;
 
                         // This exit happens after the undo group has been opened, so that group
                         // is closed before leaving on this path.
@@ -322,10 +322,10 @@ namespace MiviTro.Professional.ActionUtilities
                     }
                     // After a one-polyline selection the code falls through into the interactive
                     // loop below, rather than returning.
-                    if (selset2.Count == 1)
+                    if (givenSelection.Count == 1)
                     {
                         //chamfer one polyline comprised of 2 lines
-                        vdPolyline pline = selset2[0] as vdPolyline;
+                        vdPolyline pline = givenSelection[0] as vdPolyline;
                         if (pline == null)
                             goto _3;
 
