@@ -194,12 +194,12 @@ namespace MiviTro.Professional.ActionUtilities
                 Prompt("Height:");
                 // getUserDist returns something other than a double when the user cancels, and
                 // that counts as failure.
-                object userDistance = this.Document.ActionUtility.getUserDist(coneCenter);
+                object heightReply = this.Document.ActionUtility.getUserDist(coneCenter);
                 Prompt(null);
-                if (!(userDistance is double)) {
+                if (!(heightReply is double)) {
                     return this.RaiseErrorAndFail("CmdCone");
                 }
-                coneHeight = (double)userDistance;
+                coneHeight = (double)heightReply;
             }
             else {
                 coneHeight = (double)Height;
