@@ -459,15 +459,15 @@ namespace MiviTro.Professional.ActionUtilities
                     if (!(result is string) || (string)result != "Dimension")
                         goto labelError;
                     Prompt("Specify Length:");
-                    object result1 = Document.ActionUtility.getUserDist(null);
+                    object rectLengthReply = Document.ActionUtility.getUserDist(null);
                     Prompt(null);
-                    if (result1 == null || !(result1 is double)) goto labelError;
-                    Length = (double)result1;
+                    if (rectLengthReply == null || !(rectLengthReply is double)) goto labelError;
+                    Length = (double)rectLengthReply;
                     Prompt("Specify Height:");
-                    object result2 = Document.ActionUtility.getUserDist(null);
+                    object rectHeightReply = Document.ActionUtility.getUserDist(null);
                     Prompt(null);
-                    if (result2 == null || !(result2 is double)) goto labelError;
-                    Heig = (double)result2;
+                    if (rectHeightReply == null || !(rectHeightReply is double)) goto labelError;
+                    Heig = (double)rectHeightReply;
                     Dimen = true;
                 }
                 else
