@@ -478,7 +478,7 @@ namespace MiviTro.Professional.ActionUtilities
                     goto BadReturn;
                 dAngle = (double)RefAngle;
             }
-            bool bFlag = false;
+            bool promptAgain = false;
             // The loop runs again only after a Reference angle is entered, so the rotation prompt
             // comes back with the new reference applied to the preview.
             do
@@ -491,12 +491,12 @@ namespace MiviTro.Professional.ActionUtilities
                     {
                         this.Prompt("Rotation angle or [Reference] angle:");
                         actrot.SetAcceptedStringValues(new string[] { "Reference;R;r" },null);
-                        bFlag = true;
+                        promptAgain = true;
                     }
                     else
                     {
                         this.Prompt("Rotation:");
-                        bFlag = false;
+                        promptAgain = false;
                     }
                     Document.ActionAdd(actrot);
                     st = Document.ActionWaitToFinish(actrot, true);
@@ -511,7 +511,7 @@ namespace MiviTro.Professional.ActionUtilities
                         if (r == null)
                             goto BadReturn;
                         dAngle = (double)r;
-                        bFlag = true;
+                        promptAgain = true;
                         continue;
                     }
                     if (st != StatusCode.Success)
@@ -521,30 +521,30 @@ namespace MiviTro.Professional.ActionUtilities
                         // A picked point gives the angle of the line from the base point to that
                         // point.
                         Angle = Globals.GetAngle(basePt, (gPoint)actrot.Value);
-                        bFlag = false;
+                        promptAgain = false;
                         continue;
                     }
                     else if (actrot.Value is double)
                     {
                         Angle= (double)actrot.Value;
-                        bFlag = false;
+                        promptAgain = false;
                         continue;
                     }
-                    bFlag = false;
+                    promptAgain = false;
                     goto BadReturn;
                 }
                 if (Rotation is double)
                 {
-                    bFlag = false;
+                    promptAgain = false;
                     Angle = (double)Rotation;
                 }
                 else
                     {
-                    bFlag = false;
+                    promptAgain = false;
                     goto BadReturn;
                 }
 
-            }while (bFlag);
+            }while (promptAgain);
 
             // The rotation happens in user coordinates: world to user, move the base point to the
             // origin, rotate, move back, then user to world. For example, Angle 90 degrees with a
