@@ -314,9 +314,9 @@ namespace MiviTro.Geometry
         {
             if(intPts==null)intPts=new gPoints();
             if(region==null||region.Count==0)return false;
-            bool b=false;
-            foreach(object p in this)b=((gTriangle)p).IntersectWith(region,ref intPts)|b;
-            return b;
+            bool anyIntersection=false;
+            foreach(object p in this)anyIntersection=((gTriangle)p).IntersectWith(region,ref intPts)|anyIntersection;
+            return anyIntersection;
         }
         /// <summary>
         /// Removes triangles that have zero area, with equality equal to default area equality
@@ -624,13 +624,13 @@ namespace MiviTro.Geometry
         {
             if(intPts==null)intPts=new gPoints();
             if(region==null||region.Count==0)return false;
-            bool b=false;
+            bool anyEdgeIntersection=false;
             // Non-short-circuit | keeps every edge tested so that all of the intersection points
             // are collected.
-            b=region.IntersectWith(this.P1,P2,ref intPts)|b;
-            b=region.IntersectWith(this.P2,P3,ref intPts)|b;
-            b=region.IntersectWith(this.P3,P1,ref intPts)|b;
-            return b;
+            anyEdgeIntersection=region.IntersectWith(this.P1,P2,ref intPts)|anyEdgeIntersection;
+            anyEdgeIntersection=region.IntersectWith(this.P2,P3,ref intPts)|anyEdgeIntersection;
+            anyEdgeIntersection=region.IntersectWith(this.P3,P1,ref intPts)|anyEdgeIntersection;
+            return anyEdgeIntersection;
         }
         /// <summary>
         /// Determines if this triangle is inside a polyline region.
