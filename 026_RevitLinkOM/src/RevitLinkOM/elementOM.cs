@@ -1011,33 +1011,33 @@ namespace RevitLinkOM
               {
                 _EOM_ATS = "";
               }
-              string parameter2 = GetParameter(element, "EOM_Kind_EQ", BuiltInCategory.OST_ElectricalEquipment, GroupTypeId.Electrical);
-              if (parameter2 != null)
+              string kindValue = GetParameter(element, "EOM_Kind_EQ", BuiltInCategory.OST_ElectricalEquipment, GroupTypeId.Electrical);
+              if (kindValue != null)
               {
-                _EOM_Kind = parameter2;
+                _EOM_Kind = kindValue;
               }
               else
               {
                 // Equipment with no kind parameter defaults to "0:0", the first board entry.
                 _EOM_Kind = "0:0";
               }
-              string parameter3 = GetParameter(element, "EOM_Kind_Source_EQ", 
+              string kindSourceValue = GetParameter(element, "EOM_Kind_Source_EQ", 
                 BuiltInCategory.OST_ElectricalEquipment, GroupTypeId.Electrical);
-              if (parameter3 != null)
+              if (kindSourceValue != null)
               {
-                _EOM_Kind_Source = parameter3;
+                _EOM_Kind_Source = kindSourceValue;
               }
               else
               {
                 _EOM_Kind_Source = "";
               }
-              string parameter4 = GetParameter(element, "EOM_supplied_by_source_EQ",
+              string suppliedValue = GetParameter(element, "EOM_supplied_by_source_EQ",
                 BuiltInCategory.OST_ElectricalEquipment, GroupTypeId.Electrical);
-              if (parameter4 != null)
+              if (suppliedValue != null)
               {
                 try
                 {
-                  _EOM_supplied_by_source = Convert.ToBoolean(parameter4);
+                  _EOM_supplied_by_source = Convert.ToBoolean(suppliedValue);
                   // Both outcomes return here, so a root equipment node never reaches the circuit
                   // export below.
                   return;
@@ -1061,23 +1061,23 @@ namespace RevitLinkOM
         if (_revit != null && _revit.CircuitNumber != "<unnamed>")
         {
           x.Add(new XAttribute("rvt_id", _revit.Id.Value.ToString()));
-          double num;
+          double lengthMetres;
           try
           {
             // Revit stores length in feet, and 0.3048 converts it to metres, so 50 ft becomes
             // 15.24. If reading the length fails, 15 m is used.
-            num = _revit.Length * 0.3048;
+            lengthMetres = _revit.Length * 0.3048;
           }
           catch
           {
-            num = 15.0;
+            lengthMetres = 15.0;
           }
-          x.Add(new XAttribute("length", num));
+          x.Add(new XAttribute("length", lengthMetres));
           // Revit's internal voltage value is scaled by 0.09290304, the
           // square-feet-to-square-metres factor. This turns the internal unit into volts, so an
           // internal 2583.3 gives about 240.
-          double num2 = (double)_revit.Voltage * 0.0929030400;
-          _volts = num2.ToString();
+          double volts = _revit.Voltage * 0.0929030400;
+          _volts = volts.ToString();
           try
           {
             x.Add(new XAttribute("true_load", _revit.TrueLoad));
@@ -1200,25 +1200,25 @@ namespace RevitLinkOM
           // export here with an exception. A missing browser document skips the check.
           if (EOMRevitBrowserWFC.EOMRevitBrowserWF.doc != null)
             int.Parse(EOMRevitBrowserWFC.EOMRevitBrowserWF.doc.Application.Application.VersionNumber);
-          string parameter5 = GetParameter(_revit as Element, "EOM_ATS", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
-          if (parameter5 != null)
+          string atsValue = GetParameter(_revit as Element, "EOM_ATS", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          if (atsValue != null)
           {
-            _EOM_ATS = parameter5;
+            _EOM_ATS = atsValue;
           }
           else
           {
             _EOM_ATS = "";
           }
           // The level is taken from the first connected element only.
-          foreach (Element item2 in _revit.Elements)
+          foreach (Element firstElement in _revit.Elements)
           {
-            _level = UtilBrowser.getLevel(item2 as FamilyInstance);
+            _level = UtilBrowser.getLevel(firstElement as FamilyInstance);
             break;
           }
-          string parameter6 = GetParameter(_revit as Element, "EOM_Kind", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
-          if (parameter6 != null)
+          string kindValue = GetParameter(_revit as Element, "EOM_Kind", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          if (kindValue != null)
           {
-            _EOM_Kind = parameter6;
+            _EOM_Kind = kindValue;
           }
           else
           {
@@ -1234,31 +1234,31 @@ namespace RevitLinkOM
           // unless that element is a fixture. Only the first element is looked at.
           if (_EOM_Kind != null && _EOM_Kind.StartsWith("0:"))
           {
-            foreach (Element item4 in _revit.Elements)
+            foreach (Element loadElement in _revit.Elements)
             {
-              if (item4.Category.Name.Contains("Fixtures") || item4.Category.Name == "Mechanical Fixtures")
+              if (loadElement.Category.Name.Contains("Fixtures") || loadElement.Category.Name == "Mechanical Fixtures")
               {
                     break;
                 }
-              x.Attribute("load_name").Value = item4.Name;
+              x.Attribute("load_name").Value = loadElement.Name;
               break;
             }
           }
-          string parameter7 = GetParameter(_revit as Element, "EOM_Kind_Source", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
-          if (parameter7 != null)
+          string kindSourceValue = GetParameter(_revit as Element, "EOM_Kind_Source", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          if (kindSourceValue != null)
           {
-            _EOM_Kind_Source = parameter7;
+            _EOM_Kind_Source = kindSourceValue;
           }
           else
           {
             _EOM_Kind_Source = "";
           }
-          string parameter8 = GetParameter(_revit as Element, "EOM_supplied_by_source", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
-          if (parameter8 != null)
+          string suppliedValue = GetParameter(_revit as Element, "EOM_supplied_by_source", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          if (suppliedValue != null)
           {
             try
             {
-              _EOM_supplied_by_source = Convert.ToBoolean(parameter8);
+              _EOM_supplied_by_source = Convert.ToBoolean(suppliedValue);
             }
             catch (Exception)
             {
@@ -1269,23 +1269,23 @@ namespace RevitLinkOM
           {
             _EOM_supplied_by_source = false;
           }
-          string parameter9 = GetParameter(_revit as Element, "[eom] Notes", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
-          if (parameter9 != null && parameter9.Length > 0)
+          string noteValue = GetParameter(_revit as Element, "[eom] Notes", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          if (noteValue != null && noteValue.Length > 0)
           {
             try
             {
-              _EOM_Note = parameter9;
+              _EOM_Note = noteValue;
             }
             catch (Exception)
             {
             }
           }
-          string parameter10 = GetParameter(_revit as Element, "EOM_EquipmentType", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
-          if (parameter10 != null && parameter10.Length > 0)
+          string equipmentTypeValue = GetParameter(_revit as Element, "EOM_EquipmentType", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          if (equipmentTypeValue != null && equipmentTypeValue.Length > 0)
           {
             try
             {
-              _EOM_EquipmentType = parameter10;
+              _EOM_EquipmentType = equipmentTypeValue;
             }
             catch (Exception)
             {
@@ -1309,50 +1309,50 @@ namespace RevitLinkOM
         // Main boards get only the four board-level profile values here; setProfile is the
         // per-circuit path. clearProfile runs first, so prof_ values from an earlier call or
         // profile never mix with the new row.
-        bool flag = _isPanel || _EOM_Kind == "0:0";
-        int num = _revit.PolesNumber;
-        if (num <= 2)
+        bool isDistOrSub = _isPanel || _EOM_Kind == "0:0";
+        int phase = _revit.PolesNumber;
+        if (phase <= 2)
         {
-          num = 1;
+          phase = 1;
         }
         else
         {
-          num = 3;
+          phase = 3;
         }
-        foreach (FamilyInstance item in _revit.Elements)
+        foreach (FamilyInstance circuitElement in _revit.Elements)
         {
           // The family key uses the raw pole count, not the collapsed phase. A two-pole circuit of
           // family "Socket" and type "Twin" gives "socket (twin)_2", looked up under Phase 1.
-          string text = (item.Symbol.FamilyName + " (" + item.Symbol.Name + ")_" + _revit.PolesNumber.ToString()).ToLower();
-          foreach (XElement item2 in EOMRevitBrowserWFC.EOMRevitBrowserWF.selectedProfile.Elements())
+          string familyKey = (circuitElement.Symbol.FamilyName + " (" + circuitElement.Symbol.Name + ")_" + _revit.PolesNumber.ToString()).ToLower();
+          foreach (XElement location in EOMRevitBrowserWFC.EOMRevitBrowserWF.selectedProfile.Elements())
           {
             // A row is used only when its FC flag is the opposite of the board flag and its Phase
             // equals the collapsed pole count: 1 for up to two poles, 3 otherwise.
-            if (!(item2.Attribute("FC").Value == (!flag).ToString()) || item2.Attribute("Phase").Value != num.ToString())
+            if (!(location.Attribute("FC").Value == (!isDistOrSub).ToString()) || location.Attribute("Phase").Value != phase.ToString())
             {
               continue;
             }
-            foreach (XElement item3 in item2.Elements())
+            foreach (XElement row in location.Elements())
             {
-              if (item3.Attribute("Family").Value.ToLower() != text.ToLower())
+              if (row.Attribute("Family").Value.ToLower() != familyKey.ToLower())
               {
                 continue;
               }
-              foreach (XAttribute item4 in item3.Attributes())
+              foreach (XAttribute attribute in row.Attributes())
               {
                 // Every attribute of the matched row is copied with a prof_ prefix. x.Add throws
                 // if a prof_ attribute already exists, so this method expects a node that has no
                 // profile values yet.
-                x.Add(new XAttribute("prof_" + item4.Name.LocalName, item4.Value));
-                if (!flag || !(item4.Name.LocalName == "KIND_ID"))
+                x.Add(new XAttribute("prof_" + attribute.Name.LocalName, attribute.Value));
+                if (!isDistOrSub || !(attribute.Name.LocalName == "KIND_ID"))
                 {
                   continue;
                 }
-                if (item4.Value == "0")
+                if (attribute.Value == "0")
                 {
                   _EOM_SWB = "1";
                 }
-                else if (item4.Value == "1")
+                else if (attribute.Value == "1")
                 {
                   _EOM_SWB = "0";
                 }
@@ -1363,7 +1363,7 @@ namespace RevitLinkOM
                 // Only KIND_ID values other than "0", "1" and "" go on to the kind mapping. "0"
                 // and "1" set only the switchboard flag, with 0 mapping to EOM_SWB "1" and 1
                 // mapping to "0".
-                if (!(item4.Value != "0") || !(item4.Value != "1") || !(item4.Value != ""))
+                if (!(attribute.Value != "0") || !(attribute.Value != "1") || !(attribute.Value != ""))
                 {
                   continue;
                 }
@@ -1372,39 +1372,39 @@ namespace RevitLinkOM
                 // "0:1".
                 if (_EOM_Kind == null || _EOM_Kind == "0:0")
                 {
-                  if (item4.Value == "2")
+                  if (attribute.Value == "2")
                   {
                     _EOM_Kind = "0:4";
                   }
-                  else if (item4.Value == "3")
+                  else if (attribute.Value == "3")
                   {
                     _EOM_Kind = "0:1";
                   }
-                  else if (item4.Value == "4")
+                  else if (attribute.Value == "4")
                   {
                     _EOM_Kind = "0:2";
                   }
-                  else if (item4.Value == "5")
+                  else if (attribute.Value == "5")
                   {
                     _EOM_Kind = "0:3";
                   }
-                  else if (item4.Value == "6")
+                  else if (attribute.Value == "6")
                   {
                     _EOM_Kind = "0:6";
                   }
-                  else if (item4.Value == "7")
+                  else if (attribute.Value == "7")
                   {
                     _EOM_Kind = "0:7";
                   }
-                  else if (item4.Value == "8")
+                  else if (attribute.Value == "8")
                   {
                     _EOM_Kind = "0:8";
                   }
-                  else if (item4.Value == "9")
+                  else if (attribute.Value == "9")
                   {
                     _EOM_Kind = "0:9";
                   }
-                  else if (item4.Value == "10")
+                  else if (attribute.Value == "10")
                   {
                     _EOM_Kind = "0:5";
                   }
@@ -1481,80 +1481,80 @@ namespace RevitLinkOM
           UtilBrowser.Log("Main board " + base.Text + " (FamilyInstanceId " + _FamilyInstanceId + "): family instance not found, no profile values");
           return;
         }
-        List<ElectricalSystem> list = new List<ElectricalSystem>();
+        List<ElectricalSystem> circuits = new List<ElectricalSystem>();
         foreach (TreeNode node in base.Nodes)
         {
           if (node is elementOM && ((elementOM)node)._revit != null)
           {
-            list.Add(((elementOM)node)._revit);
+            circuits.Add(((elementOM)node)._revit);
           }
         }
         int phase;
-        string text = MainBoardProfileKey(familyInstance, list, out phase);
+        string key = MainBoardProfileKey(familyInstance, circuits, out phase);
         // The prefix keeps everything up to and including the last '_', for example "db (400a)_3"
         // gives "db (400a)_". A row whose family name is that prefix plus a suffix with no further
         // '_' is used as a fallback when no exact key with the right phase exists.
-        string text2 = text.Substring(0, text.LastIndexOf('_') + 1);
-        XElement xElement = null;
-        foreach (XElement item in EOMRevitBrowserWFC.EOMRevitBrowserWF.selectedProfile.Elements())
+        string familyRoot = key.Substring(0, key.LastIndexOf('_') + 1);
+        XElement profileRow = null;
+        foreach (XElement location in EOMRevitBrowserWFC.EOMRevitBrowserWF.selectedProfile.Elements())
         {
           // Only rows whose FC attribute is "False" take part, that is the non-final-circuit rows,
-          // matching setProfile where a board uses FC == (!flag).
-          if (!(item.Attribute("FC").Value != false.ToString()))
+          // matching setProfile where a board uses FC == (!isDistOrSub).
+          if (!(location.Attribute("FC").Value != false.ToString()))
           {
-            bool flag = item.Attribute("Phase").Value == phase.ToString();
-            foreach (XElement item2 in item.Elements())
+            bool phaseMatches = location.Attribute("Phase").Value == phase.ToString();
+            foreach (XElement row in location.Elements())
             {
-              string x = item2.Attribute("Family").Value.ToLower();
+              string family = row.Attribute("Family").Value.ToLower();
               // An exact key match on a row of the computed phase wins at once. A prefix match is
               // kept only as the first fallback seen and can still be replaced by a later exact
               // match.
-              if (flag && x == text)
+              if (phaseMatches && family == key)
               {
-                xElement = item2;
+                profileRow = row;
                 break;
               }
-              if (xElement == null && x.StartsWith(text2) && x.IndexOf('_', text2.Length) < 0)
+              if (profileRow == null && family.StartsWith(familyRoot) && family.IndexOf('_', familyRoot.Length) < 0)
               {
-                xElement = item2;
+                profileRow = row;
               }
             }
             // The outer loop stops early only once the chosen row is an exact match for the right
             // phase. Otherwise later FC rows are still searched for a better match.
-            if (xElement != null && flag && xElement.Attribute("Family").Value.ToLower() == text)
+            if (profileRow != null && phaseMatches && profileRow.Attribute("Family").Value.ToLower() == key)
             {
               break;
             }
           }
         }
-        UtilBrowser.Log("Main board " + base.Text + " (FamilyInstanceId " + _FamilyInstanceId + "): profile key '" + text + "', " + ((xElement == null) ? "no profile row" : ("profile row '" + xElement.Attribute("Family").Value + "'")));
-        if (xElement == null)
+        UtilBrowser.Log("Main board " + base.Text + " (FamilyInstanceId " + _FamilyInstanceId + "): profile key '" + key + "', " + ((profileRow == null) ? "no profile row" : ("profile row '" + profileRow.Attribute("Family").Value + "'")));
+        if (profileRow == null)
         {
           return;
         }
-        string[] array = new string[4] { "Family", "BoardRating", "BoardFaultLevel", "BoardRMS1s" };
-        foreach (string text3 in array)
+        string[] profileFields = new string[4] { "Family", "BoardRating", "BoardFaultLevel", "BoardRMS1s" };
+        foreach (string fieldName in profileFields)
         {
-          if (xElement.Attribute(text3) != null)
+          if (profileRow.Attribute(fieldName) != null)
           {
-            setXElementValue("prof_" + text3, xElement.Attribute(text3).Value);
+            setXElementValue("prof_" + fieldName, profileRow.Attribute(fieldName).Value);
           }
         }
       }
 
       public void clearProfile()
       {
-        List<XAttribute> list = new List<XAttribute>();
-        foreach (XAttribute item in x.Attributes())
+        List<XAttribute> profileAttributes = new List<XAttribute>();
+        foreach (XAttribute attribute in x.Attributes())
         {
-          if (item.Name.LocalName.ToString().StartsWith("prof_"))
+          if (attribute.Name.LocalName.ToString().StartsWith("prof_"))
           {
-            list.Add(item);
+            profileAttributes.Add(attribute);
           }
         }
-        foreach (XAttribute item2 in list)
+        foreach (XAttribute profileAttribute in profileAttributes)
         {
-          item2.Remove();
+          profileAttribute.Remove();
         }
       }
 
