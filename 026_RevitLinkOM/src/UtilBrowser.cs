@@ -1176,7 +1176,7 @@ public static string getLevel(FamilyInstance f)
 
             // The node's XML is copied, so adding attributes and children below does not change
             // the node's own element.
-            XElement xElement2 = new XElement(node.x);
+            XElement nodeCopy = new XElement(node.x);
 
             // For a partial export that starts below the top, parent attributes that are not
             // already present are merged in. The node's own values take precedence.
@@ -1184,23 +1184,23 @@ public static string getLevel(FamilyInstance f)
             {
                 foreach (XAttribute xa in (node.Parent as RevitLinkOM.elementOM).x.Attributes())
                 {
-                    if (xElement2.Attribute(xa.Name) == null)
+                    if (nodeCopy.Attribute(xa.Name) == null)
                     {
-                        xElement2.Add(new XAttribute(xa));
+                        nodeCopy.Add(new XAttribute(xa));
                     }
                 }
             }
 
 
-            AddX(node, xElement2, downstream);
+            AddX(node, nodeCopy, downstream);
 
             if (allowMultiple)
             {
-                net.Add(xElement2);
+                net.Add(nodeCopy);
             }
             else
             {
-                xDocument.Add(xElement2);
+                xDocument.Add(nodeCopy);
                 break;
             }
         }
@@ -1306,70 +1306,70 @@ public static string getLevel(FamilyInstance f)
     {
         System.Xml.Linq.XDocument xDocument = System.Xml.Linq.XDocument.Load(@file);
 
-        Dictionary<string, Dictionary<string, string>> dictionary = new Dictionary<string, Dictionary<string, string>>();
+        Dictionary<string, Dictionary<string, string>> parametersById = new Dictionary<string, Dictionary<string, string>>();
 
-        foreach (XElement xElement in xDocument.Root.Elements())
+        foreach (XElement item in xDocument.Root.Elements())
         {
-            Dictionary<string, string> dictionary2 = new Dictionary<string, string>();
-            Dictionary<string, string> dictionary3 = new Dictionary<string, string>();
-            Dictionary<string, string> dictionary4 = new Dictionary<string, string>();
+            Dictionary<string, string> itemParameters = new Dictionary<string, string>();
+            Dictionary<string, string> mcParameters = new Dictionary<string, string>();
+            Dictionary<string, string> panelParameters = new Dictionary<string, string>();
             // A missing "id", "name" or "value" attribute throws a NullReferenceException, which
             // aborts the whole read.
-            string value = xElement.Attribute("id").Value;
-            string text = "";
-            if (xElement.Attribute("FI_Id") != null)
+            string id = item.Attribute("id").Value;
+            string familyId = "";
+            if (item.Attribute("FI_Id") != null)
             {
-                text = xElement.Attribute("FI_Id").Value;
+                familyId = item.Attribute("FI_Id").Value;
             }
             // A repeated id is skipped completely, so only its first entry counts. Inside an
             // entry, a repeated name keeps its first value too.
-            if (!dictionary.ContainsKey(value))
+            if (!parametersById.ContainsKey(id))
             {
-                dictionary.Add(value, dictionary2);
+                parametersById.Add(id, itemParameters);
                 // familyIds and MC_Parameters must not already hold this id, or Add throws. The
                 // caller is expected to pass empty dictionaries.
-                familyIds.Add(value, text);
+                familyIds.Add(id, familyId);
 
-                MC_Parameters.Add(value, dictionary3);
+                MC_Parameters.Add(id, mcParameters);
 
                 if (EOMRevitBrowserWF._MagiCAD &&
-                    text != "" && !MC_Panel_Parameters.ContainsKey(text))
+                    familyId != "" && !MC_Panel_Parameters.ContainsKey(familyId))
                 {
                     // Several ids can share the same FI_Id. Only the first creates the panel map,
                     // and later ids add their panel values into that same map.
-                    MC_Panel_Parameters.Add(text, dictionary4);
+                    MC_Panel_Parameters.Add(familyId, panelParameters);
                 }
 
-                foreach (XElement xElement2 in xElement.Elements())
+                foreach (XElement parameter in item.Elements())
                 {
-                    string value2 = xElement2.Attribute("name").Value;
-                    if (!dictionary2.ContainsKey(value2))
+                    string name = parameter.Attribute("name").Value;
+                    if (!itemParameters.ContainsKey(name))
                     {
-                        string value3 = xElement2.Attribute("value").Value;
-                        dictionary2.Add(value2, value3);
+                        string parameterValue = parameter.Attribute("value").Value;
+                        itemParameters.Add(name, parameterValue);
                     }
                     if (EOMRevitBrowserWF._MagiCAD && EOMRevitBrowserWF.MagiCADPropertiesEnabled)
                     {
-                        if (xElement2.Attribute("MC_ID") != null)
+                        if (parameter.Attribute("MC_ID") != null)
                         {
-                            string value4 = xElement2.Attribute("MC_ID").Value;
-                            string value5 = xElement2.Attribute("MC_value").Value;
+                            string mcId = parameter.Attribute("MC_ID").Value;
+                            string mcValue = parameter.Attribute("MC_value").Value;
                             // A repeated MC_ID within one item throws on Add. MC_value must be
                             // present whenever MC_ID is.
-                            MC_Parameters[value].Add(value4, value5);
+                            MC_Parameters[id].Add(mcId, mcValue);
                         }
-                        if (text != "" && xElement2.Attribute("MC_PANEL_ID") != null)
+                        if (familyId != "" && parameter.Attribute("MC_PANEL_ID") != null)
                         {
-                            string value6 = xElement2.Attribute("MC_PANEL_ID").Value;
-                            string value7 = xElement2.Attribute("MC_PANEL_value").Value;
-                            MC_Panel_Parameters[text].Add(value6, value7);
+                            string mcPanelId = parameter.Attribute("MC_PANEL_ID").Value;
+                            string mcPanelValue = parameter.Attribute("MC_PANEL_value").Value;
+                            MC_Panel_Parameters[familyId].Add(mcPanelId, mcPanelValue);
                         }
                     }
                 }
             }
         }
 
-        return dictionary;
+        return parametersById;
     }
 
     #endregion
