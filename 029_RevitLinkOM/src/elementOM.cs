@@ -901,9 +901,9 @@ namespace RevitLinkOM
             Util.Log("Main board " + this.Text + " (FamilyInstanceId " + _FamilyInstanceId + "): profile key '" + key
                      + "', " + (profileRow == null ? "no profile row" : "profile row '" + profileRow.Attribute("Family").Value + "'"));
             if (profileRow == null) return;
-            foreach (string key2 in new[] { "Family", "BoardRating", "BoardFaultLevel", "BoardRMS1s" })
+            foreach (string fieldName in new[] { "Family", "BoardRating", "BoardFaultLevel", "BoardRMS1s" })
             {
-                if (profileRow.Attribute(key2) != null) setXElementValue("prof_" + key2, profileRow.Attribute(key2).Value);
+                if (profileRow.Attribute(fieldName) != null) setXElementValue("prof_" + fieldName, profileRow.Attribute(fieldName).Value);
             }
         }
         /// <summary>
@@ -1420,8 +1420,8 @@ namespace RevitLinkOM
                 // shared-parameter instances just set survive under that name.
                 foreach (String pname in parameters.Keys)
                 {
-                    IList<Parameter> parameters2 = e.GetParameters(pname);
-                    foreach (Parameter p in parameters2)
+                    IList<Parameter> namedParameters = e.GetParameters(pname);
+                    foreach (Parameter p in namedParameters)
                     {
                         if (!remainingGUIDs.Contains(p.GUID.ToString())) e.Document.Delete(p.Id); // To delete possible previous shared parameters created.
                     }
