@@ -64,8 +64,8 @@ namespace talveRia
                             // Vertex list: a count, then an (11, 21, 31) triple per vertex. A
                             // group out of order ends the list early and that group is left
                             // unhandled, so the do-loop's next read moves past it.
-                            int num2 = int.Parse(CRecord.ValueStr, NumberStyles.Any);
-                            for (int num3 = 0; num3 < num2; num3++)
+                            int vertexCount = int.Parse(CRecord.ValueStr, NumberStyles.Any);
+                            for (int vertexIndex = 0; vertexIndex < vertexCount; vertexIndex++)
                             {
                                 gPoint point1 = new gPoint();
                                 ReadCurrentRecord();
@@ -95,8 +95,8 @@ namespace talveRia
                             // Back-line vertex list with the same layout as group 92, using
                             // 12/22/32. These points are collected but never used to build the
                             // clip.
-                            int num2 = int.Parse(CRecord.ValueStr, NumberStyles.Any);
-                            for (int num3 = 0; num3 < num2; num3++)
+                            int vertexCount = int.Parse(CRecord.ValueStr, NumberStyles.Any);
+                            for (int vertexIndex = 0; vertexIndex < vertexCount; vertexIndex++)
                             {
                                 gPoint point1 = new gPoint();
                                 ReadCurrentRecord();
@@ -870,38 +870,38 @@ namespace talveRia
                     case 70:
                         if (mstyle1 != null)
                         {
-                            int flag1 = int.Parse(CRecord.ValueStr, NumberStyles.Any);
+                            int styleFlags = int.Parse(CRecord.ValueStr, NumberStyles.Any);
                             // File flag bits: 1 fill, 2 miters, 16/32/64 start cap square, inner
                             // arc and outer arc, 256/512/1024 the same end caps.
-                            if ((flag1 & 1) == 1)
+                            if ((styleFlags & 1) == 1)
                             {
                                 mstyle1.Flags |= VdMultilineFlags.Fill_on;
                             }
-                            if ((flag1 & 2) == 2)
+                            if ((styleFlags & 2) == 2)
                             {
                                 mstyle1.Flags |= VdMultilineFlags.DisplayMiters;
                             }
-                            if ((flag1 & 16) == 0x10)
+                            if ((styleFlags & 16) == 0x10)
                             {
                                 mstyle1.Flags |= VdMultilineFlags.Start_Square_Line;
                             }
-                            if ((flag1 & 0x20) == 0x20)
+                            if ((styleFlags & 0x20) == 0x20)
                             {
                                 mstyle1.Flags |= VdMultilineFlags.Start_Inner_Arc;
                             }
-                            if ((flag1 & 0x40) == 0x40)
+                            if ((styleFlags & 0x40) == 0x40)
                             {
                                 mstyle1.Flags |= VdMultilineFlags.Start_Outer_Arc;
                             }
-                            if ((flag1 & 0x100) == 0x100)
+                            if ((styleFlags & 0x100) == 0x100)
                             {
                                 mstyle1.Flags |= VdMultilineFlags.End_Square_Line;
                             }
-                            if ((flag1 & 0x200) == 0x200)
+                            if ((styleFlags & 0x200) == 0x200)
                             {
                                 mstyle1.Flags |= VdMultilineFlags.End_Inner_Arc;
                             }
-                            if ((flag1 & 0x400) == 0x400)
+                            if ((styleFlags & 0x400) == 0x400)
                             {
                                 mstyle1.Flags |= VdMultilineFlags.End_Outer_Arc;
                             }
@@ -910,39 +910,39 @@ namespace talveRia
                     case 62:
                         if (mstyle1 != null)
                         {
-                            int num3 = int.Parse(CRecord.ValueStr, NumberStyles.Any);
-                            num3 = fixcolor(short.Parse(CRecord.ValueStr));
+                            int colorIndex = int.Parse(CRecord.ValueStr, NumberStyles.Any);
+                            colorIndex = fixcolor(short.Parse(CRecord.ValueStr));
                             // Only indices 0 through 256 are stored. Anything else leaves the fill
                             // color unchanged.
-                            if (((num3 > -1) && (num3 < 257)))
+                            if (((colorIndex > -1) && (colorIndex < 257)))
                             {
-                                mstyle1.FillColor.OldColorIndex = (short)num3;
+                                mstyle1.FillColor.OldColorIndex = (short)colorIndex;
                             }
                         }
                         break;
                     case 51:
                         if (mstyle1 != null)
                         {
-                            double num4 = ReadDouble(CRecord.ValueStr, Activator.GetNumberFormat());
-                            mstyle1.StartAngle = Globals.DegreesToRadians(num4);
+                            double angleDegrees = ReadDouble(CRecord.ValueStr, Activator.GetNumberFormat());
+                            mstyle1.StartAngle = Globals.DegreesToRadians(angleDegrees);
                         }
                         break;
                     case 52:
                         if (mstyle1 != null)
                         {
-                            double num4 = ReadDouble(CRecord.ValueStr, Activator.GetNumberFormat());
-                            mstyle1.EndAngle = Globals.DegreesToRadians(num4);
+                            double angleDegrees = ReadDouble(CRecord.ValueStr, Activator.GetNumberFormat());
+                            mstyle1.EndAngle = Globals.DegreesToRadians(angleDegrees);
                         }
                         break;
                     case 71:
-                        int num1 = int.Parse(CRecord.ValueStr, NumberStyles.Any);
+                        int elementCount = int.Parse(CRecord.ValueStr, NumberStyles.Any);
                         if (mstyle1 != null)
                         {
                             // Group 71 gives the element count. Existing elements are replaced,
                             // and each element reads optional 49 offset, 62 color and 6 linetype
                             // groups in that order.
                             mstyle1.Elements.RemoveAll();
-                            for (int num2 = 0; num2 < num1; num2++)
+                            for (int elementIndex = 0; elementIndex < elementCount; elementIndex++)
                             {
                                 vdMultilineStyleElement selement1 = new vdMultilineStyleElement();
                                 selement1.ElementColor.ByLayer = true;
@@ -956,8 +956,8 @@ namespace talveRia
                                 }
                                 if (CRecord.CodeStr == 0x3e)
                                 {
-                                    short num4 = fixcolor(short.Parse(CRecord.ValueStr));
-                                    selement1.ElementColor.OldColorIndex = num4;
+                                    short colorIndex = fixcolor(short.Parse(CRecord.ValueStr));
+                                    selement1.ElementColor.OldColorIndex = colorIndex;
                                     ReadCurrentRecord();
                                 }
                                 // The linetype group is the last one an element reads. The loop
