@@ -52,9 +52,9 @@ public partial class vdDXFSAVE
                 // under a named pattern stop after the scale in group 41.
                 if (myhatch.FillMode == VdConstFill.VdFillModePattern)
                 {
-                    int num1 = myhatch.HatchPattern.PatternLines.Count;
+                    int patternLineCount = myhatch.HatchPattern.PatternLines.Count;
                     AddRecord(77, ispatdouble.ToString());
-                    AddRecord(78, num1.ToString());
+                    AddRecord(78, patternLineCount.ToString());
 
                     // Each pattern line origin is moved by HatchOrigin, so the exported base
                     // points carry the hatch origin. The _USER Pattern case below writes the
@@ -302,10 +302,10 @@ public partial class vdDXFSAVE
                         }
                     case VdConstFill.VdFillModePattern:
                         {
-                            int num1 = myhatch.HatchPattern.PatternLines.Count;
+                            int patternLineCount = myhatch.HatchPattern.PatternLines.Count;
                             AddRecord(41, myhatch.HatchScale);
                             AddRecord(77, "0");
-                            AddRecord(78, num1.ToString());
+                            AddRecord(78, patternLineCount.ToString());
                             foreach (grPatternLine patline in myhatch.HatchPattern.PatternLines)
                             {
                                 Matrix mat2 = new Matrix();
