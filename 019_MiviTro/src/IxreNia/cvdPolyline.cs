@@ -42,10 +42,10 @@ namespace IxreNia
             {
                 // The bulges are copied out before VertexList is replaced, because the old vertex
                 // objects are no longer reachable afterwards.
-                DoubleArray list1 = new DoubleArray();
+                DoubleArray bulges = new DoubleArray();
                 foreach (Vertex Vert in Wrapper.VertexList)
                 {
-                    list1.Add(Vert.Bulge);
+                    bulges.Add(Vert.Bulge);
                 }
 
                 Wrapper.VertexList = Variants.Variant2Vertexes(value);
@@ -55,8 +55,8 @@ namespace IxreNia
                 {
                     // If the new list is longer than the old one, the extra vertices are not
                     // touched.
-                    if (i >= list1.Count) break;
-                    Vert.Bulge = list1[i];
+                    if (i >= bulges.Count) break;
+                    Vert.Bulge = bulges[i];
                     i++;
                 }
             }
