@@ -956,26 +956,26 @@ namespace OpenVDF
             // and the list.
             Write(stream, obj.Default);
             int ind = 0;
-            vdPrimary obj1;
+            vdPrimary light;
             vdFigure fig;
             for (int i = 0; i < obj.Count; i++)
             {
-                obj1 = obj[i];
-                if (obj1 == obj.Default)
+                light = obj[i];
+                if (light == obj.Default)
                     continue;
-                if (obj1.Deleted == true)
+                if (light.Deleted == true)
                     continue;
                 ++ind;
             }
             stream.Write(ind);
             for (int i = 0; i < obj.Count; i++)
             {
-                obj1 = obj[i];
-                if (obj1 == obj.Default)
+                light = obj[i];
+                if (light == obj.Default)
                     continue;
-                if (obj1.Deleted == true)
+                if (light.Deleted == true)
                     continue;
-                fig = obj1 as vdFigure;
+                fig = light as vdFigure;
                 Write(stream, fig as vdLight);
             }
         }
