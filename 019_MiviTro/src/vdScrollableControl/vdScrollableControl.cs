@@ -1689,19 +1689,19 @@ namespace vdScrollableControl
                             }
 
                             render.PushPenstyle(this.TextColor, render.PixelSize * 2);
-                            double d1 = unitviewdistance;
+                            double labelStep = unitviewdistance;
                             if (total != passed)
                             {
-                                d1 = unitviewdistance * ((int)((lastsize / unitviewdistance)+1.5));
+                                labelStep = unitviewdistance * ((int)((lastsize / unitviewdistance)+1.5));
                             }
                             // The origin is always labelled, with no tick line, whatever the label
                             // spacing.
-                            DrawRulerXvalue(xscale, 0, render, DrawTextMod.Draw, d1, false, mLineBase, out testsize);
+                            DrawRulerXvalue(xscale, 0, render, DrawTextMod.Draw, labelStep, false, mLineBase, out testsize);
                             nextpos = cb.Max.x - (cb.Max.x) % unitviewdistance;
                             while (nextpos > cb.Min.x + this.Width * render.PixelSize)
                             {
-                                this.DrawRulerXvalue(xscale, nextpos, render, DrawTextMod.Draw, d1, true, mLineBase, out testsize);
-                                nextpos -= d1;
+                                this.DrawRulerXvalue(xscale, nextpos, render, DrawTextMod.Draw, labelStep, true, mLineBase, out testsize);
+                                nextpos -= labelStep;
                             }
                             render.PopPenstyle();
                             nextpos = cb.Max.x - (cb.Max.x) % (unitviewdistance / 2);
@@ -1737,17 +1737,17 @@ namespace vdScrollableControl
                             }
 
                             render.PushPenstyle(this.TextColor, render.PixelSize * 2);
-                            d1 = unitviewdistance;
+                            labelStep = unitviewdistance;
                             if (total != passed)
                             {
-                                d1 = unitviewdistance * ((int)((lastsize / unitviewdistance) + 1.5));
+                                labelStep = unitviewdistance * ((int)((lastsize / unitviewdistance) + 1.5));
                             }
-                            DrawRulerYvalue(yscale, 0, render, DrawTextMod.Draw, d1, false, mLineBase, out testsize);
+                            DrawRulerYvalue(yscale, 0, render, DrawTextMod.Draw, labelStep, false, mLineBase, out testsize);
                             nextpos = cb.Min.y - (cb.Min.y) % unitviewdistance;
                             while (nextpos < cb.Max.y - this.Width * render.PixelSize)
                             {
-                                this.DrawRulerYvalue(yscale, nextpos, render, DrawTextMod.Draw, d1, true, mLineBase, out testsize);
-                                nextpos += d1;
+                                this.DrawRulerYvalue(yscale, nextpos, render, DrawTextMod.Draw, labelStep, true, mLineBase, out testsize);
+                                nextpos += labelStep;
                             }
                             render.PopPenstyle();
                             nextpos = cb.Min.y - (cb.Min.y) % (unitviewdistance / 2);
@@ -1787,24 +1787,24 @@ namespace vdScrollableControl
                     return false;
                 if (drawline)
                 {
-                    var a1 = new gPoint(sx, render.ClipBounds.Ymax - (this.Width * render.PixelSize) * (1-lineheightPercent));
-                    var a2 = new gPoint(sx, render.ClipBounds.Ymax - (this.Width * render.PixelSize));
-                    render.DrawLine(this, a1, a2);
+                    var tickStart = new gPoint(sx, render.ClipBounds.Ymax - (this.Width * render.PixelSize) * (1-lineheightPercent));
+                    var tickEnd = new gPoint(sx, render.ClipBounds.Ymax - (this.Width * render.PixelSize));
+                    render.DrawLine(this, tickStart, tickEnd);
                 }
                 if (drawtext == DrawTextMod.None) return true;
-                string value1 = FormatLength(value);
+                string valuetext = FormatLength(value);
                 // The text is scaled so its ascent is mTextHeight of the ruler width; the 1.1
                 // factor keeps some gap between neighbouring labels.
                 double scale = (this.Width * render.PixelSize) * mTextHeight / Textstyle.Ascent;
-                Box b1 = Textstyle.GetBaseTextBox(value1, null);
-                textsize = 1.1 * b1.Width * scale;
+                Box labelBox = Textstyle.GetBaseTextBox(valuetext, null);
+                textsize = 1.1 * labelBox.Width * scale;
                 bool draw = textsize <= testTextsize;
                 if (!draw) return false;
                 if (draw && drawtext == DrawTextMod.TestFit) return true;
 
                 MiviTro.Geometry.Matrix lnTrns = new MiviTro.Geometry.Matrix();
                 double xy = Textstyle.TopLeftOffsetY;
-                double xx = -b1.Left - b1.Width / 2;
+                double xx = -labelBox.Left - labelBox.Width / 2;
                 // The label is placed in the strip so that text height plus the longest tick line
                 // fill it and the remaining space is shared evenly above and below.
                 double yd = 0.5 * (Width * render.PixelSize) * (1.0 - (mTextHeight + mLineBase));
@@ -1813,7 +1813,7 @@ namespace vdScrollableControl
                 lnTrns.RotateZMatrix(0);
                 lnTrns.TranslateMatrix(sx, render.ClipBounds.Ymax-yd, 0);
                 render.PushMatrix(lnTrns);
-                render.DrawString(this, Textstyle, null, value1, b1);
+                render.DrawString(this, Textstyle, null, valuetext, labelBox);
                 render.PopMatrix();
 
                 return true;
@@ -1828,9 +1828,9 @@ namespace vdScrollableControl
                     return false;
                 if (drawline)
                 {
-                    var a1 = new gPoint(render.ClipBounds.Xmin + (this.Width * render.PixelSize)*(1-lineheightPercent), syy);
-                    var a2 = new gPoint(render.ClipBounds.Xmin + (this.Width * render.PixelSize), syy);
-                    render.DrawLine(this, a1, a2);
+                    var tickStart = new gPoint(render.ClipBounds.Xmin + (this.Width * render.PixelSize)*(1-lineheightPercent), syy);
+                    var tickEnd = new gPoint(render.ClipBounds.Xmin + (this.Width * render.PixelSize), syy);
+                    render.DrawLine(this, tickStart, tickEnd);
                 }
                 if (drawtext == DrawTextMod.None) return true;
                 // On a paper layout without an active viewport, or when the model is shown on
@@ -1839,15 +1839,15 @@ namespace vdScrollableControl
                 string valuetext = FormatLength(value*(((this.mcontrol.BaseControl.ActiveDocument.ActiveLayOut.IsModel==false && this.mcontrol.BaseControl.ActiveDocument.ActiveLayOut.ActiveViewPort==null)||this.IsModelInPrinterPaper) ? -1 : 1));
 
                 double scale = (this.Width * render.PixelSize) * mTextHeight / Textstyle.Ascent;
-                Box b1 = Textstyle.GetBaseTextBox(valuetext, null);
-                textsize = 1.1 * b1.Width * scale;
+                Box labelBox = Textstyle.GetBaseTextBox(valuetext, null);
+                textsize = 1.1 * labelBox.Width * scale;
                 var draw = textsize <= testTextsize;
                 if (!draw) return false;
                 if (draw && drawtext == DrawTextMod.TestFit) return true;
 
                 MiviTro.Geometry.Matrix lnTrns = new MiviTro.Geometry.Matrix();
                 double xy = Textstyle.TopLeftOffsetY;
-                double xx = -b1.Left - b1.Width / 2;
+                double xx = -labelBox.Left - labelBox.Width / 2;
                 double yd = 0.5 * (Width * render.PixelSize) * (1.0 - (mTextHeight + mLineBase));
                 lnTrns.ScaleMatrix(scale, scale, 1);
                 lnTrns.TranslateMatrix(xx * scale, xy * scale, 0);
@@ -1855,7 +1855,7 @@ namespace vdScrollableControl
                 lnTrns.RotateZMatrix(1.5707963267948);
                 lnTrns.TranslateMatrix(render.ClipBounds.Xmin + (yd), syy, 0);
                 render.PushMatrix(lnTrns);
-                render.DrawString(this, Textstyle, null, valuetext, b1);
+                render.DrawString(this, Textstyle, null, valuetext, labelBox);
                 render.PopMatrix();
                 return true;
             }
