@@ -542,102 +542,102 @@ namespace RenderFormats
                 if (type.Equals(typeof(MiviTro.Render.ElevatedGradientColors)))
                 { 
                     MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(MiviTro.Render.ElevatedGradientColors.vdElevatedGradientColorKeyValuePair),ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-                    MiviTro.Render.ElevatedGradientColors items1 =(MiviTro.Render.ElevatedGradientColors) obj;
+                    MiviTro.Render.ElevatedGradientColors collection =(MiviTro.Render.ElevatedGradientColors) obj;
                     for (int i = 0; i < items.Count; i++)
-                        items1.Add(items[i]);
+                        collection.Add(items[i]);
                     return;
                 }
 
                 if (type.Equals(typeof(MiviTro.DrawElements.grPatternLines)))
                 {
                     MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(MiviTro.DrawElements.grPatternLine), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-                    MiviTro.DrawElements.grPatternLines items1 = (MiviTro.DrawElements.grPatternLines)obj;
+                    MiviTro.DrawElements.grPatternLines collection = (MiviTro.DrawElements.grPatternLines)obj;
                     for (int i = 0; i < items.Count; i++)
-                        items1.Add((MiviTro.DrawElements.grPatternLine)items[i]);
+                        collection.Add((MiviTro.DrawElements.grPatternLine)items[i]);
                     return;
                 }
 
                 if (type.Equals(typeof(MiviTro.Geometry.Vertexes)))
                 {
                     MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(MiviTro.Geometry.Vertex), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-                    MiviTro.Geometry.Vertexes items1 = (MiviTro.Geometry.Vertexes)obj;
+                    MiviTro.Geometry.Vertexes collection = (MiviTro.Geometry.Vertexes)obj;
                     for (int i = 0; i < items.Count; i++)
-                        items1.Add(items[i]);
+                        collection.Add(items[i]);
                     return;
                 }
 
                 if (type.Equals(typeof(MiviTro.Geometry.gPoints)))
                 {
                     MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(MiviTro.Geometry.gPoint), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-                    MiviTro.Geometry.gPoints items1 = (MiviTro.Geometry.gPoints)obj;
+                    MiviTro.Geometry.gPoints collection = (MiviTro.Geometry.gPoints)obj;
                     for (int i = 0; i < items.Count; i++)
-                        items1.Add(items[i]);
+                        collection.Add(items[i]);
                     return;
                 }
 
                 if (type.Equals(typeof(MiviTro.Geometry.DoubleArray)))
                 {
                     MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(double), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-                    MiviTro.Geometry.DoubleArray items1 = (MiviTro.Geometry.DoubleArray)obj;
+                    MiviTro.Geometry.DoubleArray collection = (MiviTro.Geometry.DoubleArray)obj;
                     for (int i = 0; i < items.Count; i++)
-                        items1.Add((double)items[i]);
+                        collection.Add((double)items[i]);
                     return;
                 }
 
                 if (type.Equals(typeof(MiviTro.Geometry.Int32Array)))
                 {
                     MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(int), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-                    MiviTro.Geometry.Int32Array items1 = (MiviTro.Geometry.Int32Array)obj;
+                    MiviTro.Geometry.Int32Array collection = (MiviTro.Geometry.Int32Array)obj;
                     for (int i = 0; i < items.Count; i++)
-                        items1.Add((int)items[i]);
+                        collection.Add((int)items[i]);
                     return;
                 }
 
                 if (type.Equals(typeof(MiviTro.Render.LineTypeSegments)))
                 {
                     MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(MiviTro.Render.LineTypeSegment), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-                    MiviTro.Render.LineTypeSegments items1 = (MiviTro.Render.LineTypeSegments)obj;
+                    MiviTro.Render.LineTypeSegments collection = (MiviTro.Render.LineTypeSegments)obj;
                     for (int i = 0; i < items.Count; i++)
-                        items1.Add(items[i]);
+                        collection.Add(items[i]);
                     return;
                 }
 
                 if (type.Equals(typeof(MiviTro.Professional.vdObjects.vdPalette)))
                 {
                     MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(MiviTro.Professional.vdObjects.vdColor), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-                    MiviTro.Professional.vdObjects.vdPalette items1 = (MiviTro.Professional.vdObjects.vdPalette)obj;
+                    MiviTro.Professional.vdObjects.vdPalette collection = (MiviTro.Professional.vdObjects.vdPalette)obj;
                     // Palette and group lists are cleared first, so the file replaces the defaults
                     // instead of adding to them.
-                    items1.RemoveAll();
+                    collection.RemoveAll();
                     for (int i = 0; i < items.Count; i++)
-                        items1.Add((MiviTro.Professional.vdObjects.vdColor)items[i]);
+                        collection.Add((MiviTro.Professional.vdObjects.vdColor)items[i]);
                     return;
                 }
                 if (type.Equals(typeof(MiviTro.Professional.vdCollections.vdGroups)))
                 {
                     MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(MiviTro.Professional.vdPrimaries.vdGroup), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-                    MiviTro.Professional.vdCollections.vdGroups items1 = (MiviTro.Professional.vdCollections.vdGroups)obj;
-                    items1.RemoveAll();
+                    MiviTro.Professional.vdCollections.vdGroups collection = (MiviTro.Professional.vdCollections.vdGroups)obj;
+                    collection.RemoveAll();
                     for (int i = 0; i < items.Count; i++)
-                        items1.AddItem(items[i] as MiviTro.Professional.vdPrimaries.vdGroup);
+                        collection.AddItem(items[i] as MiviTro.Professional.vdPrimaries.vdGroup);
                     return;
                 }
 
 				if (type.Equals(typeof(MiviTro.Generics.vdArray<MiviTro.Geometry.gPoints>)))
 				{
 					MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(MiviTro.Geometry.gPoints), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-					MiviTro.Generics.vdArray<MiviTro.Geometry.gPoints> items1 = (MiviTro.Generics.vdArray<MiviTro.Geometry.gPoints>)obj;
+					MiviTro.Generics.vdArray<MiviTro.Geometry.gPoints> collection = (MiviTro.Generics.vdArray<MiviTro.Geometry.gPoints>)obj;
 					for (int i = 0; i < items.Count; i++)
-						items1.AddItem((MiviTro.Geometry.gPoints)items[i]);
+						collection.AddItem((MiviTro.Geometry.gPoints)items[i]);
 					return;
 				}
 
 				if (type.Equals(typeof(MiviTro.Generics.vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation>)))
 				{
 					MiviTro.Generics.vdArray<object> items = ReadArrayObject(typeof(MiviTro.Geometry.GpcWrapper.ClippingOperation), ref objectdata, ref spos, ref epos, handles,resolvehandles, document,null);
-					MiviTro.Generics.vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation> items1 = (MiviTro.Generics.vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation>)obj;
+					MiviTro.Generics.vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation> collection = (MiviTro.Generics.vdArray<MiviTro.Geometry.GpcWrapper.ClippingOperation>)obj;
 					for (int i = 0; i < items.Count; i++)
-						items1.AddItem((MiviTro.Geometry.GpcWrapper.ClippingOperation)items[i]);
+						collection.AddItem((MiviTro.Geometry.GpcWrapper.ClippingOperation)items[i]);
 					return;
 				}
 
