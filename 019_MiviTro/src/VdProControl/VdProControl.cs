@@ -695,9 +695,9 @@ namespace VdProControl
                 else if (msg.message == 0x204) button = (short)IxveVo.VdConstButton.RightButton;
                 else if (msg.message == 0x207) button = (short)IxveVo.VdConstButton.MiddleButton;
                 short shift = 0;
-                if ((Control.ModifierKeys & Keys.Shift) != Keys.None) shift = (short)((short)shift + 1);
-                if ((Control.ModifierKeys & Keys.Control) != Keys.None) shift = (short)((short)shift + 2);
-                if ((Control.ModifierKeys & Keys.Alt) != Keys.None) shift = (short)((short)shift + 4);
+                if ((Control.ModifierKeys & Keys.Shift) != Keys.None) shift = (short)(shift + 1);
+                if ((Control.ModifierKeys & Keys.Control) != Keys.None) shift = (short)(shift + 2);
+                if ((Control.ModifierKeys & Keys.Alt) != Keys.None) shift = (short)(shift + 4);
                 gPoint gp = vdFramedControl.BaseControl.ActiveDocument.CursorPos(MiviTro.WinMessages.MessageManager.MousePositionFromLParam(msg.lParam));
                 gp = vdFramedControl.BaseControl.ActiveDocument.World2ViewMatrix.Transform(gp);
                 this.OnJobMouseDown("BaseAction_" + ac.GetType().Name, button, shift, gp.x, gp.y, ref t);
@@ -705,9 +705,9 @@ namespace VdProControl
             else if (msg.message == 0x100)
             {
                 short shift = 0;
-                if ((Control.ModifierKeys & Keys.Shift) != Keys.None) shift = (short)((short)shift + 1);
-                if ((Control.ModifierKeys & Keys.Control) != Keys.None) shift = (short)((short)shift + 2);
-                if ((Control.ModifierKeys & Keys.Alt) != Keys.None) shift = (short)((short)shift + 4);
+                if ((Control.ModifierKeys & Keys.Shift) != Keys.None) shift = (short)(shift + 1);
+                if ((Control.ModifierKeys & Keys.Control) != Keys.None) shift = (short)(shift + 2);
+                if ((Control.ModifierKeys & Keys.Alt) != Keys.None) shift = (short)(shift + 4);
                 this.OnJobKeyDown("BaseAction_" + ac.GetType().Name, (short)(msg.wParam.ToInt32()), shift, ref t);
             }
             else if (msg.message == 0x102)
@@ -1083,9 +1083,9 @@ namespace VdProControl
             if (e.Button == System.Windows.Forms.MouseButtons.Right) button = (Int16)IxveVo.VdConstButton.RightButton;
             if (e.Button == System.Windows.Forms.MouseButtons.Middle) button = (Int16)IxveVo.VdConstButton.MiddleButton;
             short shift = 0;
-            if ((Control.ModifierKeys & Keys.Shift) != Keys.None) shift = (short)((short)shift + 1);
-            if ((Control.ModifierKeys & Keys.Control) != Keys.None) shift = (short)((short)shift + 2);
-            if ((Control.ModifierKeys & Keys.Alt) != Keys.None) shift = (short)((short)shift + 4);
+            if ((Control.ModifierKeys & Keys.Shift) != Keys.None) shift = (short)(shift + 1);
+            if ((Control.ModifierKeys & Keys.Control) != Keys.None) shift = (short)(shift + 2);
+            if ((Control.ModifierKeys & Keys.Alt) != Keys.None) shift = (short)(shift + 4);
             MiviTro.Geometry.gPoint gp = vdFramedControl.BaseControl.ActiveDocument.CursorPos(e.Location);
             gp = vdFramedControl.BaseControl.ActiveDocument.World2ViewMatrix.Transform(gp);
 
@@ -1120,9 +1120,9 @@ namespace VdProControl
             if (e.Button == System.Windows.Forms.MouseButtons.Right) button = (Int16)IxveVo.VdConstButton.RightButton;
             if (e.Button == System.Windows.Forms.MouseButtons.Middle) button = (Int16)IxveVo.VdConstButton.MiddleButton;
             short shift = 0;
-            if ((Control.ModifierKeys & Keys.Shift) != Keys.None) shift = (short)((short)shift + 1);
-            if ((Control.ModifierKeys & Keys.Control) != Keys.None) shift = (short)((short)shift + 2);
-            if ((Control.ModifierKeys & Keys.Alt) != Keys.None) shift = (short)((short)shift + 4);
+            if ((Control.ModifierKeys & Keys.Shift) != Keys.None) shift = (short)(shift + 1);
+            if ((Control.ModifierKeys & Keys.Control) != Keys.None) shift = (short)(shift + 2);
+            if ((Control.ModifierKeys & Keys.Alt) != Keys.None) shift = (short)(shift + 4);
             MiviTro.Geometry.gPoint gp = vdFramedControl.BaseControl.ActiveDocument.CursorPos(e.Location);
             gp = vdFramedControl.BaseControl.ActiveDocument.World2ViewMatrix.Transform(gp);
             this.OnCoordMouseMove(gp.x, gp.y);
@@ -1141,9 +1141,9 @@ namespace VdProControl
             if (e.Button == System.Windows.Forms.MouseButtons.Right) button = (Int16)IxveVo.VdConstButton.RightButton;
             if (e.Button == System.Windows.Forms.MouseButtons.Middle) button = (Int16)IxveVo.VdConstButton.MiddleButton;
             short shift = 0;
-            if ((Control.ModifierKeys & Keys.Shift) != Keys.None) shift = (short)((short)shift + 1);
-            if ((Control.ModifierKeys & Keys.Control) != Keys.None) shift = (short)((short)shift + 2);
-            if ((Control.ModifierKeys & Keys.Alt) != Keys.None) shift = (short)((short)shift + 4);
+            if ((Control.ModifierKeys & Keys.Shift) != Keys.None) shift = (short)(shift + 1);
+            if ((Control.ModifierKeys & Keys.Control) != Keys.None) shift = (short)(shift + 2);
+            if ((Control.ModifierKeys & Keys.Alt) != Keys.None) shift = (short)(shift + 4);
             MiviTro.Geometry.gPoint gp = vdFramedControl.BaseControl.ActiveDocument.CursorPos(e.Location);
             gp = vdFramedControl.BaseControl.ActiveDocument.World2ViewMatrix.Transform(gp);
             this.OnMouseUp(button, shift, gp.x, gp.y);
@@ -1247,8 +1247,8 @@ namespace VdProControl
             if (e.Button == System.Windows.Forms.MouseButtons.Left) i |= (short)IxveVo.VdConstWheel.wheelLeft;
             if (e.Button == System.Windows.Forms.MouseButtons.Right) i |= (short)IxveVo.VdConstWheel.wheelRight;
             if (e.Button == System.Windows.Forms.MouseButtons.Middle) i |= (short)IxveVo.VdConstWheel.wheelMiddle;
-            if ((Control.ModifierKeys & Keys.Shift) != Keys.None) i |= (short)((short)IxveVo.VdConstWheel.wheelShift);
-            if ((Control.ModifierKeys & Keys.Control) != Keys.None) i |= (short)((short)IxveVo.VdConstWheel.wheelControl);
+            if ((Control.ModifierKeys & Keys.Shift) != Keys.None) i |= (short)IxveVo.VdConstWheel.wheelShift;
+            if ((Control.ModifierKeys & Keys.Control) != Keys.None) i |= (short)IxveVo.VdConstWheel.wheelControl;
             MiviTro.Geometry.gPoint gp = vdFramedControl.BaseControl.ActiveDocument.CursorPos(e.Location);
             gp = vdFramedControl.BaseControl.ActiveDocument.World2ViewMatrix.Transform(gp);
             short t = 0;
