@@ -1200,7 +1200,7 @@ namespace RevitLinkOM
           // export here with an exception. A missing browser document skips the check.
           if (EOMRevitBrowserWFC.EOMRevitBrowserWF.doc != null)
             int.Parse(EOMRevitBrowserWFC.EOMRevitBrowserWF.doc.Application.Application.VersionNumber);
-          string atsValue = GetParameter(_revit as Element, "EOM_ATS", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          string atsValue = GetParameter(_revit, "EOM_ATS", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
           if (atsValue != null)
           {
             _EOM_ATS = atsValue;
@@ -1215,7 +1215,7 @@ namespace RevitLinkOM
             _level = UtilBrowser.getLevel(firstElement as FamilyInstance);
             break;
           }
-          string kindValue = GetParameter(_revit as Element, "EOM_Kind", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          string kindValue = GetParameter(_revit, "EOM_Kind", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
           if (kindValue != null)
           {
             _EOM_Kind = kindValue;
@@ -1244,7 +1244,7 @@ namespace RevitLinkOM
               break;
             }
           }
-          string kindSourceValue = GetParameter(_revit as Element, "EOM_Kind_Source", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          string kindSourceValue = GetParameter(_revit, "EOM_Kind_Source", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
           if (kindSourceValue != null)
           {
             _EOM_Kind_Source = kindSourceValue;
@@ -1253,7 +1253,7 @@ namespace RevitLinkOM
           {
             _EOM_Kind_Source = "";
           }
-          string suppliedValue = GetParameter(_revit as Element, "EOM_supplied_by_source", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          string suppliedValue = GetParameter(_revit, "EOM_supplied_by_source", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
           if (suppliedValue != null)
           {
             try
@@ -1269,7 +1269,7 @@ namespace RevitLinkOM
           {
             _EOM_supplied_by_source = false;
           }
-          string noteValue = GetParameter(_revit as Element, "[eom] Notes", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          string noteValue = GetParameter(_revit, "[eom] Notes", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
           if (noteValue != null && noteValue.Length > 0)
           {
             try
@@ -1280,7 +1280,7 @@ namespace RevitLinkOM
             {
             }
           }
-          string equipmentTypeValue = GetParameter(_revit as Element, "EOM_EquipmentType", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
+          string equipmentTypeValue = GetParameter(_revit, "EOM_EquipmentType", BuiltInCategory.OST_ElectricalCircuit, GroupTypeId.Electrical);
           if (equipmentTypeValue != null && equipmentTypeValue.Length > 0)
           {
             try
