@@ -252,7 +252,7 @@ internal static class ContainmentPath
 
         // A breadth-first search, so the run found is the one with the fewest elements. The map
         // doubles as the visited set. from maps to null, which ends the walk back.
-        var previous = new Dictionary<ElementId, Element> { { from.Id, (Element)null } };
+        var previous = new Dictionary<ElementId, Element> { { from.Id, null } };
         var queue    = new Queue<Element>();
 
         queue.Enqueue(from);
