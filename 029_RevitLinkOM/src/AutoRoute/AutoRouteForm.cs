@@ -814,7 +814,7 @@ namespace RevitLinkOM.AutoRoute
             {
                 // An applied circuit's path is read back from the model, since that is what was
                 // written. It is null if the circuit is gone or the read fails.
-                try { return ((Element)r.System).IsValidObject ? r.System.GetCircuitPath().ToList() : null; }
+                try { return r.System.IsValidObject ? r.System.GetCircuitPath().ToList() : null; }
                 catch (Autodesk.Revit.Exceptions.ApplicationException) { return null; }
             }
             if (!r.Routable) return null;
@@ -825,7 +825,7 @@ namespace RevitLinkOM.AutoRoute
                 List<Element> sections = r.Sections.Select(s => doc.GetElement(s.Element)).ToList();
                 // Any deleted section, circuit or device makes the cached routing meaningless, so
                 // the user is told to route again.
-                if (sections.Any(e => e == null) || !((Element)r.System).IsValidObject || !r.Device.IsValidObject)
+                if (sections.Any(e => e == null) || !r.System.IsValidObject || !r.Device.IsValidObject)
                     throw new InvalidOperationException("the circuit or its containment has changed since it was routed;"
                         + " find the routes again");
                 XYZ from;
