@@ -392,7 +392,7 @@ namespace RevitLinkOM.ContainmentFill
             Label label = new Label { Text = caption, AutoSize = true, Margin = new Padding(0, 6, 4, 0) };
             box.Minimum = min; box.Maximum = max; box.DecimalPlaces = 0;
             box.Width = 60;
-            box.Value = (decimal)Math.Max((double)min, Math.Min((double)max, value));
+            box.Value = (decimal)Math.Max(min, Math.Min(max, value));
             box.Margin = new Padding(0, 3, 18, 0);
             // ValueChanged also fires when ShowSettings loads a row's values. ApplyToSelected
             // ignores it then because of showingSettings.
