@@ -26,8 +26,8 @@ namespace RevitLinkOM
 
                 // The definition file is rebuilt empty next to the add-in assembly each time, so a
                 // group name clash inside it cannot occur.
-                String a = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location);
-                String sfile = a + "\\EOMPanelFamelySharedParameters.txt";
+                String addinFolder = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location);
+                String sfile = addinFolder + "\\EOMPanelFamelySharedParameters.txt";
 
                 if (File.Exists(sfile))
                 {
