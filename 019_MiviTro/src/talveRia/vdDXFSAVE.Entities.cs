@@ -825,7 +825,7 @@ namespace talveRia
                                     }
                                     // Records the last written vertex for the continuity test on
                                     // the next edge.
-                                    lstpnt = (gPoint)pts1.Last();
+                                    lstpnt = pts1.Last();
                                 }
                                 else
                                 {
@@ -885,7 +885,7 @@ namespace talveRia
                                             AddRecord(10, v.x);
                                             AddRecord(20, v.y);
                                         }
-                                        lstpnt=(gPoint)mPolyline.VertexList.Last();
+                                        lstpnt=mPolyline.VertexList.Last();
                                         // Files newer than 2004 expect the 97 fit-data count after
                                         // a spline edge. Older files do not have it.
                                         if (version > 2004)

@@ -397,7 +397,7 @@ namespace talveRia
             AddRecord(13, spnts[3].x);
             AddRecord(23, spnts[3].y);
             AddRecord(33, spnts[3].z);
-            AddRecord(70, ((int)tdface.EdgeVisibility).GetHashCode().ToString());
+            AddRecord(70, tdface.EdgeVisibility.GetHashCode().ToString());
 
             Addxproperties(entity);
             AddURLTool(entity);
@@ -656,7 +656,7 @@ namespace talveRia
             AddRecord(72, "100");
             foreach (string s in viewport.FrozenLayerList)
             {
-                MiviTro.Professional.vdPrimaries.vdLayer ly = (MiviTro.Professional.vdPrimaries.vdLayer)
+                MiviTro.Professional.vdPrimaries.vdLayer ly =
                                 MainDoc.Layers.FindName(s);
                 // A layer name not found in the drawing is searched for in each external
                 // reference, using the part after the last '|'. It is written only when the name
@@ -668,7 +668,7 @@ namespace talveRia
                     {
                         int ind = s.LastIndexOf('|');
                         string sss = s.Substring(ind + 1, s.Length - ind - 1);
-                        ly = (MiviTro.Professional.vdPrimaries.vdLayer)doc.Layers.FindName(sss);
+                        ly = doc.Layers.FindName(sss);
                         if (ly != null && xRefLayers.Count > 0)
                         {
                             if (xRefLayers.ContainsKey(s))

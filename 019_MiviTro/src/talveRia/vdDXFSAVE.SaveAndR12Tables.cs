@@ -955,7 +955,7 @@ namespace talveRia
                 }
                 string LayoutName = "*Paper_Space";
                 string hndl = BlockHandles.FindHandleFromBlockTable(LayoutName);
-                AddViewport12((vdLayout)afterlayout, LayoutName, 0, hndl);
+                AddViewport12(afterlayout, LayoutName, 0, hndl);
                 // Paper space entities are passed add67 = true with the paper space block handle
                 // as owner, so each of them carries group 67 = 1.
                 addblkentities12(afterlayout.Entities, hndl, true);

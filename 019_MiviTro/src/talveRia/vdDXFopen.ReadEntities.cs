@@ -64,7 +64,7 @@ namespace talveRia
 
 					// The index after fixcolor is applied to the pen, and for hatches to the fill
 					// colour too.
-					fig.PenColor.OldColorIndex = (short)color;
+					fig.PenColor.OldColorIndex = color;
 
 					if (Ishatch)
 						((entity as vdPolyhatch).HatchProperties.FillColor).OldColorIndex = color;
