@@ -1062,7 +1062,7 @@ namespace IxreNia
             Point p1 = Wrapper.World2PixelMatrix.Transform2GDIPoint(p);
             vdEntities entities = Wrapper.Select3d(p1, Wrapper.ActiveActionRender.GlobalProperties.PickSizeScaled);
             if (entities != null && entities.Count > 0)
-                return cvdFigure.Create(entities[0] as vdFigure);
+                return cvdFigure.Create(entities[0]);
             return null;
         }
         public Double LensAngle
@@ -1929,7 +1929,7 @@ namespace IxreNia
                                     {
                                         if (o < 0)
                                             f++;
-                                        o = (int)Math.Abs(o);
+                                        o = Math.Abs(o);
                                         // An index larger than VertexList.Count skips that face
                                         // rather than throwing. Every vertex index is checked the
                                         // same way before it is subtracted by one.
@@ -1939,21 +1939,21 @@ namespace IxreNia
                                             o = pface.FaceList[i + 1];
                                             if (o < 0)
                                                 f += 2;
-                                            o = (int)Math.Abs(o);
+                                            o = Math.Abs(o);
                                             if (o <= pface.VertexList.Count)
                                             {
                                                 gPoint p2 = pface.VertexList[o - 1];
                                                 o = pface.FaceList[i + 2];
                                                 if (o < 0)
                                                     f += 4;
-                                                o = (int)Math.Abs(o);
+                                                o = Math.Abs(o);
                                                 if (o <= pface.VertexList.Count)
                                                 {
                                                     gPoint p3 = pface.VertexList[o - 1];
                                                     o = pface.FaceList[i + 3];
                                                     if (o < 0)
                                                         f += 8;
-                                                    o = (int)Math.Abs(o);
+                                                    o = Math.Abs(o);
                                                     if (o <= pface.VertexList.Count)
                                                     {
                                                         gPoint p4 = pface.VertexList[o - 1];

@@ -25,7 +25,7 @@ namespace IxreNia
         {
             get
             {
-                return unchecked((int)((System.IntPtr)(System.Runtime.InteropServices.Marshal.GetIUnknownForObject(this.Wrapper))).ToInt64());
+                return unchecked((int)(System.Runtime.InteropServices.Marshal.GetIUnknownForObject(this.Wrapper)).ToInt64());
             }
         }
         

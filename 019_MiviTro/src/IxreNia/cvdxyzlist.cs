@@ -36,7 +36,7 @@ namespace IxreNia
         }
         internal MiviTro.Geometry.gPoints Wrapper
         {
-            get { return mObj as MiviTro.Geometry.gPoints; }
+            get { return mObj; }
         }
 
         public cvdxyzlist(MiviTro.Geometry.gPoints wrapObj)
