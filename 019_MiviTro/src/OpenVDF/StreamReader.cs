@@ -1663,10 +1663,10 @@ namespace OpenVDF
 
             int templ;
             templ = stream.ReadInt16();
-            templ = (short)stream.ReadInt16();
+            templ = stream.ReadInt16();
             if (HasDimOverrideValue(overwrite, vdDimension.DimOverWrite.TextVerJust))
                 dim.TextVerJust = (VdConstDimTextVerJust)templ;
-            templ = (short)stream.ReadInt16();
+            templ = stream.ReadInt16();
             if (HasDimOverrideValue(overwrite, vdDimension.DimOverWrite.TextHorRotation))
                 dim.TextHorRotation = (VdConstDimTextHorRot)templ;
             templ = stream.ReadInt16();
@@ -2000,7 +2000,7 @@ namespace OpenVDF
             string layname = stream.ReadVDFString();
             stream.Document.Layers.AddResolveProperty(retdim, "Layer", layname);
             ReadXproperties(retdim.XProperties, stream);
-            int ucount = (int)stream.ReadInt32();
+            int ucount = stream.ReadInt32();
             Matrix ECSMatrix = retdim.ECSMatrix.GetInvertion();
             for (int i = 0; i < ucount; i++)
             {
@@ -2020,7 +2020,7 @@ namespace OpenVDF
                 vdCurves aarc = new vdCurves();
                 retdim.PolyCurves.AddItem(aarc);
                 aarc.AddItem(polycurv);
-                int cval = (int)stream.ReadInt32();
+                int cval = stream.ReadInt32();
                 GpcWrapper.ClippingOperation daop;
                 if (cval == 1)
                     daop = GpcWrapper.ClippingOperation.Intersection;
@@ -2144,7 +2144,7 @@ namespace OpenVDF
             ReadSectionClips(port.Sections, stream);
             vdColor bkcoltemp = ReadColor(null, stream);
             if (bkcoltemp.IsColorIndexOrTrueColor)
-                port.BkColorEx = (System.Drawing.Color)bkcoltemp.AsSystemColor();
+                port.BkColorEx = bkcoltemp.AsSystemColor();
             else
                 port.BkColorEx = System.Drawing.Color.Empty;
             return port;
@@ -2388,7 +2388,7 @@ namespace OpenVDF
 
 
             ly.World2ViewMatrix = m;
-            int rendermode = (int)(stream.ReadInt32());
+            int rendermode = stream.ReadInt32();
             ly.RenderMode = vdRender.Mode.Wire2d;
             switch (rendermode)
             {
@@ -2434,7 +2434,7 @@ namespace OpenVDF
             if (!bkcoltemp.IsColorIndexOrTrueColor)
                 ly.BkColorEx = System.Drawing.Color.Empty;
             else
-                ly.BkColorEx = (System.Drawing.Color)bkcoltemp.AsSystemColor();
+                ly.BkColorEx = bkcoltemp.AsSystemColor();
             ReadEntities(ly.Entities, stream);
 
             ly.SpaceMode = VdConstSpaceMode.SPACEMOD_PAPER; /*get the actual mode*/

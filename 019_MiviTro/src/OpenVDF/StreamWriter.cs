@@ -56,7 +56,7 @@ namespace OpenVDF
                         // image size. Arrays of 6 bytes or fewer write size 0 and no image bytes.
                         if (array.Count > 6)
                             arrSize = array.ReadInt32(2);
-                        stream.Write((uint)arrSize);
+                        stream.Write(arrSize);
                         stream.Write(array, (int)arrSize);
                     }
                     else
@@ -1027,7 +1027,7 @@ namespace OpenVDF
                     continue;
                 ++index;
             }
-            stream.Write((int)index);
+            stream.Write(index);
 
             foreach (vdSectionClip Sclip in obj)
             {
