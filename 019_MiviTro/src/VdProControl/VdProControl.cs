@@ -625,7 +625,7 @@ namespace VdProControl
             }
             if (m.Msg == commandIdMessage)
             {
-                this.OnCommandId(((IntPtr)m.LParam).ToInt32());
+                this.OnCommandId(m.LParam.ToInt32());
             }
             base.WndProc(ref m);
         }
@@ -2334,7 +2334,7 @@ namespace VdProControl
             {
                 mImageSaveSize = value;
                 if (vdFramedControl.BaseControl.ActiveDocument != null)
-                    vdFramedControl.BaseControl.ActiveDocument.ImageSaveSize = (Int32)value;
+                    vdFramedControl.BaseControl.ActiveDocument.ImageSaveSize = value;
             }
         }
         [Browsable(false)]
@@ -2828,7 +2828,7 @@ namespace VdProControl
         public Int32 VdColorIndexToRGB(Int16 Index)
         {
             if (mCvdDocument == null) return 0;
-            return (System.Int32)mCvdDocument.Palette.VdColorIndexToRGB(Index);
+            return mCvdDocument.Palette.VdColorIndexToRGB(Index);
         }
         public bool VdShellExecute(string Operation, string ApplicationName, string Parameters, Int32 ShowCmd)
         {
