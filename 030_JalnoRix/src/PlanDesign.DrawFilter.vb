@@ -524,7 +524,7 @@ Partial Public Class PlanDesign
                     penColor = figuro.PenColor
                 End If
 
-                Dim LineWeight As VdConstLineWeight = CType(figuro.LineWeight, VdConstLineWeight)
+                Dim LineWeight As VdConstLineWeight = figuro.LineWeight
                 If figuro.LineWeight = VdConstLineWeight.LW_BYBLOCK Or figuro.LineWeight = VdConstLineWeight.LW_BYLAYER Or figuro.LineWeight = VdConstLineWeight.LW_DOCUMENTDEFAULT Then
                     LineWeight = ActiveDoc.ActiveLayer.LineWeight
                 End If

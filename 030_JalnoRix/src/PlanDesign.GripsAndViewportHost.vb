@@ -48,7 +48,7 @@ Partial Public Class PlanDesign
 
                             Dim _poly As vdPolyline
                             If TypeOf fig Is CustomVDFObjects.Plan.WireLine Then
-                                _poly = CType((CType(fig, CustomVDFObjects.Plan.WireLine)).Polyline, vdPolyline)
+                                _poly = CType(fig, CustomVDFObjects.Plan.WireLine).Polyline
                             Else
                                 _poly = CType(fig, vdPolyline)
                             End If
@@ -85,7 +85,7 @@ Partial Public Class PlanDesign
                                         ' The wire's polyline is cloned and changed off-document,
                                         ' then assigned inside the undo group, so one undo step
                                         ' restores the previous polyline.
-                                        Dim new_PolyLine As vdPolyline = CType(CType(_poly.Clone(ActiveDoc), vdPolyline), vdPolyline)
+                                        Dim new_PolyLine As vdPolyline = CType(_poly.Clone(ActiveDoc), vdPolyline)
                                         ' Segment i runs from vertex i to vertex i+1, so the new
                                         ' vertex goes at i+1. For example, a click on segment 2
                                         ' puts the vertex between the old vertices 2 and 3, at

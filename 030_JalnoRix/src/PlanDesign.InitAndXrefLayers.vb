@@ -286,7 +286,7 @@ Partial Public Class PlanDesign
         ' Only inserts whose block name starts with "DXF_BLOCK_" are treated as referenced
         ' drawings, and other inserts are left alone. A Nothing argument fails the TypeOf test, so
         ' no layers change but the redraw still happens.
-        If TypeOf f Is MiviTro.Professional.vdFigures.vdInsert AndAlso CType(f, MiviTro.Professional.vdFigures.vdInsert).Block.Name.StartsWith("DXF_BLOCK_") Then
+        If TypeOf f Is MiviTro.Professional.vdFigures.vdInsert AndAlso f.Block.Name.StartsWith("DXF_BLOCK_") Then
             Dim r = New ReferenceFigure(f)
             r.SetLayersVisibility()
         End If
@@ -295,7 +295,7 @@ Partial Public Class PlanDesign
         End If
     End Sub
     Public Sub SetXrefLayersColor(f As MiviTro.Professional.vdFigures.vdInsert, Optional redraw As Boolean = True)
-        If TypeOf f Is MiviTro.Professional.vdFigures.vdInsert AndAlso CType(f, MiviTro.Professional.vdFigures.vdInsert).Block.Name.StartsWith("DXF_BLOCK_") Then
+        If TypeOf f Is MiviTro.Professional.vdFigures.vdInsert AndAlso f.Block.Name.StartsWith("DXF_BLOCK_") Then
             Dim r = New ReferenceFigure(f)
             r.SetLayersColor()
         End If

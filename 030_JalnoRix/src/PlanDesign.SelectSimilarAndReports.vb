@@ -439,7 +439,7 @@ Partial Public Class PlanDesign
                     ' A non-wire symbol with InclSymbol also counts itself once, keyed by its
                     ' block's "Name" XProperty; this needs a non-null Insert.
                     If TypeOf sym Is CustomVDFObjects.Plan.WireLine = False AndAlso sym.InclSymbol Then
-                        Dim block As String = CType(sym.Insert.Block, vdPrimaries.vdBlock).XProperties("Name")
+                        Dim block As String = sym.Insert.Block.XProperties("Name")
                         Dim Qnt As Double = 1
                         If resstotal.ContainsKey(block) = False Then
                             resstotal.Add(block, 0)
