@@ -721,8 +721,8 @@ namespace RevitLinkOM
         {
             try
             {
-                List<string> list = new List<string>();
-                List<double> listArea = new List<double>();
+                List<string> spacesNames = new List<string>();
+                List<double> spacesAreas = new List<double>();
                 UtilBrowser.Log("Start elementOM set space");
 
                 if (_revit.BaseEquipment != null && _revit.BaseEquipment.Location != null)
@@ -737,10 +737,10 @@ namespace RevitLinkOM
 
                             // Spaces are deduplicated by name, so two spaces with the same name
                             // count once and only the first one's area is kept.
-                            if (space != null && space.Name != null && space.Name != "" && !list.Contains(space.Name))
+                            if (space != null && space.Name != null && space.Name != "" && !spacesNames.Contains(space.Name))
                             {
-                                list.Add(space.Name);
-                                listArea.Add(space.Area);
+                                spacesNames.Add(space.Name);
+                                spacesAreas.Add(space.Area);
                             }
                         }
                     }
@@ -749,8 +749,8 @@ namespace RevitLinkOM
                 // save spaces
                 _spaces = "";
 
-                _spacesNo = list.Count.ToString();
-                foreach (string s in list)
+                _spacesNo = spacesNames.Count.ToString();
+                foreach (string s in spacesNames)
                 {
                     // The list is '|'-terminated, for example "Office|Store|", and an empty list
                     // gives "".
@@ -759,7 +759,7 @@ namespace RevitLinkOM
 
                 _spacesArea = "";
                 double totalArea = 0;
-                foreach (double d in listArea)
+                foreach (double d in spacesAreas)
                 {
                     // Each area is rounded before summing, dividing by 10.7639111056 ft² per m².
                     // For example 107.64 ft² becomes 10.0 m², and the total is the sum of the
@@ -1178,15 +1178,15 @@ namespace RevitLinkOM
           // when it has one, replaces the load name.
           if (_revit.LoadName == "Other" && _revit.Elements.Size == 1)
           {
-            foreach (FamilyInstance item in _revit.Elements)
+            foreach (FamilyInstance instance in _revit.Elements)
             {
-              Parameter parameter = item.get_Parameter(BuiltInParameter.ALL_MODEL_INSTANCE_COMMENTS);
+              Parameter parameter = instance.get_Parameter(BuiltInParameter.ALL_MODEL_INSTANCE_COMMENTS);
               if (parameter != null)
               {
-                string text = parameter.AsString();
-                if (text != null && text.Length > 0)
+                string comment = parameter.AsString();
+                if (comment != null && comment.Length > 0)
                 {
-                  x.Attribute("load_name").Value = text;
+                  x.Attribute("load_name").Value = comment;
                   break;
                 }
               }
