@@ -93,13 +93,13 @@ public static string RealString(double a)
 public static string IdList(
     IList<FamilyInstance> elements)
 {
-    string a = string.Empty;
+    string ids = string.Empty;
     foreach (Element e in elements)
     {
-        if (0 < a.Length) { a += ", "; }
-        a += e.Id.Value.ToString();
+        if (0 < ids.Length) { ids += ", "; }
+        ids += e.Id.Value.ToString();
     }
-    return a;
+    return ids;
 }
 #endregion // Actions on sequences
 
@@ -422,9 +422,9 @@ public static void StoreDataInElement(Element equ, XElement data)
     Entity entity = new Entity(schema);
     
     // insert data into each schema field as required
-    Field f1 = schema.GetField("ElectricalOMID");
+    Field idField = schema.GetField("ElectricalOMID");
     // Stores a fixed value whatever data is passed in. The data argument is not read.
-    entity.Set(f1, "12345");
+    entity.Set(idField, "12345");
 
     // attach entity to element
     equ.SetEntity(entity);
