@@ -1135,45 +1135,45 @@ namespace IxreNia
         /// </summary>
         public object Purge(string PurgeFlag)
         {
-            object obj = null;
-            string flag = PurgeFlag.ToUpper(CultureInfo.InvariantCulture);
-            switch (flag)
+            object result = null;
+            string purgeOption = PurgeFlag.ToUpper(CultureInfo.InvariantCulture);
+            switch (purgeOption)
             {
                 case "ALLEX":
-                    obj = Wrapper.Purge();
+                    result = Wrapper.Purge();
                     break;
                 case "LAYERSEX":
-                    obj = Wrapper.Layers.Purge();
+                    result = Wrapper.Layers.Purge();
                     break;
                 case "TEXTSTYLESEX":
-                    obj = Wrapper.TextStyles.Purge();
+                    result = Wrapper.TextStyles.Purge();
                     break;
                 case "DIMSTYLESEX":
-                    obj = Wrapper.DimStyles.Purge();
+                    result = Wrapper.DimStyles.Purge();
                     break;
                 case "BLOCKSEX":
-                    obj = Wrapper.Blocks.Purge();
+                    result = Wrapper.Blocks.Purge();
                     break;
                 case "IMAGESEX":
-                    obj = Wrapper.Images.Purge();
+                    result = Wrapper.Images.Purge();
                     break;
                 case "ALL":
-                    obj = Wrapper.Purge();
+                    result = Wrapper.Purge();
                     break;
                 case "LAYERS":
-                    obj = Wrapper.Layers.Purge();
+                    result = Wrapper.Layers.Purge();
                     break;
                 case "TEXTSTYLES":
-                    obj = Wrapper.TextStyles.Purge();
+                    result = Wrapper.TextStyles.Purge();
                     break;
                 case "DIMSTYLES":
-                    obj = Wrapper.DimStyles.Purge();
+                    result = Wrapper.DimStyles.Purge();
                     break;
                 case "BLOCKS":
-                    obj = Wrapper.Blocks.Purge();
+                    result = Wrapper.Blocks.Purge();
                     break;
                 case "IMAGES":
-                    obj = Wrapper.Images.Purge();
+                    result = Wrapper.Images.Purge();
                     break;
                 case "GETLAYERS":
                     {
@@ -1189,7 +1189,7 @@ namespace IxreNia
                             i++;
                         }
 
-                        obj = array;
+                        result = array;
                         break;
                     }
                 case "GETTEXTSTYLES":
@@ -1207,7 +1207,7 @@ namespace IxreNia
                             i++;
                         }
 
-                        obj = array;
+                        result = array;
                         break;
                     }
                 case "GETDIMSTYLES":
@@ -1224,7 +1224,7 @@ namespace IxreNia
                             i++;
                         }
 
-                        obj = array;
+                        result = array;
                         break;
                     }
                 case "GETBLOCKS":
@@ -1241,14 +1241,14 @@ namespace IxreNia
                             i++;
                         }
 
-                        obj = array;
+                        result = array;
                         break;
                     }
                 default:
-                    obj = null;
+                    result = null;
                     break;
             }
-            return obj;
+            return result;
         }
         public void SetModifiedFlag(bool Value)
         {
@@ -2030,12 +2030,12 @@ namespace IxreNia
                 return;
             if (objectwalker.mEventContextObject == null)
                 return;
-            IxveVo.VdConstExplodeEx flag = IxveVo.VdConstExplodeEx.EXPLODEEX_NONE;
+            IxveVo.VdConstExplodeEx explodeMode = IxveVo.VdConstExplodeEx.EXPLODEEX_NONE;
             if (objectwalker.mEventContextObject is IxveVo.VdConstExplodeEx)
-                flag = (IxveVo.VdConstExplodeEx)objectwalker.mEventContextObject;
+                explodeMode = (IxveVo.VdConstExplodeEx)objectwalker.mEventContextObject;
 
             // Hatch mode accepts any hatchable figure whose fill mode is not None.
-            if (flag == IxveVo.VdConstExplodeEx.EXPLODEEX_HATCHES)
+            if (explodeMode == IxveVo.VdConstExplodeEx.EXPLODEEX_HATCHES)
             {
                 vdFigure _fig = obj as vdFigure;
                 if (_fig == null || _fig.Deleted)
@@ -2046,14 +2046,14 @@ namespace IxreNia
                     return;
                 AddTo = true;
             }
-            else if (flag == IxveVo.VdConstExplodeEx.EXPLODEEX_MTEXTS)
+            else if (explodeMode == IxveVo.VdConstExplodeEx.EXPLODEEX_MTEXTS)
             {
                 vdMText mtext = obj as vdMText;
                 if (mtext == null || mtext.Deleted)
                     return;
                 AddTo = true;
             }
-            else if (flag == IxveVo.VdConstExplodeEx.EXPLODEEX_SOLIDPLINES)
+            else if (explodeMode == IxveVo.VdConstExplodeEx.EXPLODEEX_SOLIDPLINES)
             {
                 vdPolyline plin = obj as vdPolyline;
                 if (plin == null || plin.Deleted)
