@@ -428,13 +428,13 @@ namespace OpenVDF
             Write(stream, obj.LineType);
             stream.WriteUNICODEString(obj.Name);
             Write(stream, obj.XProperties);
-            short flag = 0;
+            short layerFlags = 0;
             // Layer flags use bit 1 for frozen and bit 4 for locked.
             if (obj.Frozen)
-                flag = (short)(flag | 1);
+                layerFlags = (short)(layerFlags | 1);
             if (obj.Lock)
-                flag = (short)(flag | 4);
-            stream.Write(flag);
+                layerFlags = (short)(layerFlags | 4);
+            stream.Write(layerFlags);
         }
 
         public static void Write(vdfWriter stream, vdLayout obj)
@@ -578,17 +578,17 @@ namespace OpenVDF
             stream.WriteUNICODEString(obj.FontFile);
             stream.Write(obj.Height);
             stream.Write((double)0);
-            int flag = 0;
+            int styleFlags = 0;
             // Style flag bits: 2 bold, 4 oblique angle set, 8 underline, 16 centre line.
             if (obj.Extra.Bold == true)
-                flag |= 2;
+                styleFlags |= 2;
             if (obj.Extra.ObliquingAngle != 0.0)
-                flag |= 4;
+                styleFlags |= 4;
             if ((obj.Extra.TextLine & grTextStyleExtra.TextLineFlags.UnderLine) != 0)
-                flag |= 8;
+                styleFlags |= 8;
             if ((obj.Extra.TextLine & grTextStyleExtra.TextLineFlags.CenterLine) != 0)
-                flag |= 16;
-            stream.Write(flag);
+                styleFlags |= 16;
+            stream.Write(styleFlags);
             stream.WriteUNICODEString(obj.BigFontFile);
             stream.Write((short)obj.Flag);
         }
@@ -1093,12 +1093,12 @@ namespace OpenVDF
                 ++no;
             }
             stream.Write(no);
-            int temp = 0, structsize = 0;
+            int segmentPadding = 0, structsize = 0;
             // Each line-type record carries a fixed reserved block: 30 segment slots of the padded
             // 174-byte segment struct, plus 4 + 1024 + 8 bytes, rounded by GetStructAddMemSize.
-            // The first call also returns in temp the padding each segment needs after its shape
+            // The first call also returns in segmentPadding the padding each segment needs after its shape
             // number.
-            vdfReader.GetStructAddMemSize(vdfReader.GetStructAddMemSize(174, ref temp) * 30 + 4 + 1024 + 8, ref structsize);
+            vdfReader.GetStructAddMemSize(vdfReader.GetStructAddMemSize(174, ref segmentPadding) * 30 + 4 + 1024 + 8, ref structsize);
             foreach (vdLineType fig in obj)
             {
                 if (fig.Deleted == true)
@@ -1119,7 +1119,7 @@ namespace OpenVDF
                     // Alignment padding inside the segment struct. Its byte count comes from the
                     // GetStructAddMemSize call above, so padded and empty slots stay the same
                     // size.
-                    for (int i = 0; i < temp; i++)
+                    for (int i = 0; i < segmentPadding; i++)
                         stream.Write((byte)0);
                     stream.Write((double)segm.ShapeScale);
                     stream.Write((double)segm.ShapeRotation);
@@ -1141,7 +1141,7 @@ namespace OpenVDF
                     stream.Write((byte)0);
                     stream.Write((short)0);
                     stream.Write((short)0);
-                    for (int i = 0; i < temp; i++)
+                    for (int i = 0; i < segmentPadding; i++)
                         stream.Write((byte)0);
                     stream.Write((double)0);
                     stream.Write((double)0);
