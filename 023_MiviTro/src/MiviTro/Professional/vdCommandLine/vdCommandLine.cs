@@ -639,34 +639,34 @@ namespace MiviTro.Professional.vdCommandLine
 
             if (classToLoad == null)
             {
-                Assembly a = null;
+                Assembly commandAssembly = null;
                 try
                 {
-                    Assembly[] list = AppDomain.CurrentDomain.GetAssemblies();
-                    foreach (Assembly item in list)
+                    Assembly[] loadedAssemblies = AppDomain.CurrentDomain.GetAssemblies();
+                    foreach (Assembly item in loadedAssemblies)
                     {
                         // The match is an exact, case-sensitive comparison with the manifest
                         // module's file name, for example "MyCommands.dll". A different casing in
                         // the commands file skips this and loads from disk instead.
                         if (item.ManifestModule.Name == com.DllName)
                         {
-                            a = item;
-                            if (a != null) break;
+                            commandAssembly = item;
+                            if (commandAssembly != null) break;
                         }
                     }
 
                     string fnameout;
-                    if (a == null)
+                    if (commandAssembly == null)
                     {
                         // Any exception in this block, including one raised when no document is
                         // attached, ends in CommandNotLoaded rather than propagating.
                         mDocument.FindFile(com.DllName, out fnameout);
-                        a = MiviTro.Serialize.Activator.LoadAssembly(fnameout);
+                        commandAssembly = MiviTro.Serialize.Activator.LoadAssembly(fnameout);
                     }
                 }
                 catch { return CommandNotLoaded(); }
-                if (a == null) return CommandNotLoaded();
-                classToLoad = a.GetType(com.Type, false);
+                if (commandAssembly == null) return CommandNotLoaded();
+                classToLoad = commandAssembly.GetType(com.Type, false);
                 if (classToLoad == null) return CommandNotLoaded();
             }
 
@@ -1248,8 +1248,7 @@ namespace MiviTro.Professional.vdCommandLine
             set
             {
                 // Values below 2 are raised to 2; for example, 0 becomes 2.
-                int num = Math.Max(2, value);
-                PopupForm.mMaxNumberOfCommandsShown = num;
+                PopupForm.mMaxNumberOfCommandsShown = Math.Max(2, value);
             }
         }           
         /// <summary>
