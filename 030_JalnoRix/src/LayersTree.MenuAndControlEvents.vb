@@ -470,7 +470,7 @@ Partial Public Class LayersTree
         Me.SkipSelect = True
         TreeView1.BeginUpdate()
         Dim l As vdLayer = TreeView1.SelectedNode.Tag
-        Dim b As Boolean = sender Is MoveUpToolStripMenuItem
+        Dim moveUp As Boolean = sender Is MoveUpToolStripMenuItem
         Dim col As System.Windows.Forms.TreeNodeCollection
         If TreeView1.SelectedNode.Parent Is Nothing Then
             col = TreeView1.Nodes
@@ -479,23 +479,23 @@ Partial Public Class LayersTree
         End If
         Dim n As TreeNode = TreeView1.SelectedNode
         Dim index As Integer = n.Index
-        Dim c As Boolean = False
-        ' Moving up at index 0, or down at the last index, leaves c False, so nothing is reordered
+        Dim moved As Boolean = False
+        ' Moving up at index 0, or down at the last index, leaves moved False, so nothing is reordered
         ' or rebuilt.
-        If b Then
+        If moveUp Then
             If index > 0 Then
                 n.Remove()
                 col.Insert(index - 1, n)
-                c = True
+                moved = True
             End If
         Else
             If index < col.Count - 1 Then
                 n.Remove()
                 col.Insert(index + 1, n)
-                c = True
+                moved = True
             End If
         End If
-        If c Then
+        If moved Then
             ' sortlayers walks the whole tree, each parent before its children and top to bottom,
             ' calling ChangeOrder on every layer. This makes the document's layer order match the
             ' tree.
