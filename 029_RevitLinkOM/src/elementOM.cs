@@ -921,30 +921,30 @@ namespace RevitLinkOM
 
             // Every element of the circuit is cast to FamilyInstance here, so any other element
             // type throws.
-            foreach (FamilyInstance mainBoard in _revit.Elements)
+            foreach (FamilyInstance circuitElement in _revit.Elements)
             {
                 // The row key uses the raw pole count, not the collapsed phase. A 2-pole circuit
                 // is therefore searched among Phase "1" locations for rows ending "_2".
-                string famName = (mainBoard.Symbol.FamilyName + " (" + mainBoard.Symbol.Name + ")_" + this._revit.PolesNumber).ToLower();
-                foreach (XElement l in App.selectedProfile.Elements())
+                string familyKey = (circuitElement.Symbol.FamilyName + " (" + circuitElement.Symbol.Name + ")_" + this._revit.PolesNumber).ToLower();
+                foreach (XElement location in App.selectedProfile.Elements())
                 {
                     // Distribution boards and sub-boards read locations with FC "False", and all
                     // other circuits read FC "True".
-                    if (l.Attribute("FC").Value == (!IsDistOrSub).ToString() && l.Attribute("Phase").Value == phase.ToString())
+                    if (location.Attribute("FC").Value == (!IsDistOrSub).ToString() && location.Attribute("Phase").Value == phase.ToString())
                     {
-                        foreach (XElement sl in l.Elements())
+                        foreach (XElement row in location.Elements())
                         {
-                            if (sl.Attribute("Family").Value.ToLower() == famName.ToLower())
+                            if (row.Attribute("Family").Value.ToLower() == familyKey.ToLower())
                             {
-                                foreach (XAttribute al in sl.Attributes())
+                                foreach (XAttribute attribute in row.Attributes())
                                 {
-                                    x.Add(new XAttribute("prof_" + al.Name.LocalName, al.Value));
-                                    if (IsDistOrSub == true && al.Name.LocalName == "KIND_ID")
+                                    x.Add(new XAttribute("prof_" + attribute.Name.LocalName, attribute.Value));
+                                    if (IsDistOrSub == true && attribute.Name.LocalName == "KIND_ID")
                                     {
                                         // KIND_ID "0" gives EOM_SWB "1", "1" gives "0", and any
                                         // other value gives an empty string.
-                                        if (al.Value == "0") _EOM_SWB = "1"; else if (al.Value == "1") _EOM_SWB = "0"; else _EOM_SWB = "";
-                                        if (al.Value != "0" && al.Value != "1" && al.Value != "")
+                                        if (attribute.Value == "0") _EOM_SWB = "1"; else if (attribute.Value == "1") _EOM_SWB = "0"; else _EOM_SWB = "";
+                                        if (attribute.Value != "0" && attribute.Value != "1" && attribute.Value != "")
                                         {
                                             // The kind is only replaced when it is unset or still
                                             // the generic board kind "0:0", so a kind read from
@@ -952,15 +952,15 @@ namespace RevitLinkOM
                                             // "3" maps to "0:1".
                                             if (_EOM_Kind == null || _EOM_Kind == "0:0")
                                             {
-                                                if (al.Value == "2") { _EOM_Kind = "0:4"; }
-                                                else if (al.Value == "3") { _EOM_Kind = "0:1"; }
-                                                else if (al.Value == "4") { _EOM_Kind = "0:2"; }
-                                                else if (al.Value == "5") { _EOM_Kind = "0:3"; }
-                                                else if (al.Value == "6") { _EOM_Kind = "0:6"; }
-                                                else if (al.Value == "7") { _EOM_Kind = "0:7"; }
-                                                else if (al.Value == "8") { _EOM_Kind = "0:8"; }
-                                                else if (al.Value == "9") { _EOM_Kind = "0:9"; }
-                                                else if (al.Value == "10") { _EOM_Kind = "0:5"; }
+                                                if (attribute.Value == "2") { _EOM_Kind = "0:4"; }
+                                                else if (attribute.Value == "3") { _EOM_Kind = "0:1"; }
+                                                else if (attribute.Value == "4") { _EOM_Kind = "0:2"; }
+                                                else if (attribute.Value == "5") { _EOM_Kind = "0:3"; }
+                                                else if (attribute.Value == "6") { _EOM_Kind = "0:6"; }
+                                                else if (attribute.Value == "7") { _EOM_Kind = "0:7"; }
+                                                else if (attribute.Value == "8") { _EOM_Kind = "0:8"; }
+                                                else if (attribute.Value == "9") { _EOM_Kind = "0:9"; }
+                                                else if (attribute.Value == "10") { _EOM_Kind = "0:5"; }
                                             }
                                         }
                                     }
