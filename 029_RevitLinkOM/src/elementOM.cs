@@ -439,9 +439,9 @@ namespace RevitLinkOM
                 Util.Log("Start elementOM set space");
                 if (this._revit.BaseEquipment != null && this._revit.BaseEquipment.Location != null)
                 {
-                    foreach (Element point in this._revit.Elements)
+                    foreach (Element element in this._revit.Elements)
                     {
-                        LocationPoint lp = point.Location as LocationPoint;
+                        LocationPoint lp = element.Location as LocationPoint;
                         if (lp != null)
                         {
                             Space spc = this._revit.Document.GetSpaceAtPoint(lp.Point);
