@@ -187,10 +187,10 @@ Partial Public Class PlanDesign
         ' All figures are suppressed while the layers tree reports a change in progress.
         If LayersTree1.ChangeFromTree Then cancel = True : Exit Sub
 
-        Dim tmp2 As vdFigure = CType(sender, vdFigure)
+        Dim drawnFigure As vdFigure = CType(sender, vdFigure)
         ' A figure flagged HiddenInSubPages is shown only on the active layer. A missing flag
         ' converts to False.
-        If tmp2.Layer IsNot ActiveDoc.ActiveLayer AndAlso tmp2.Layer.On AndAlso CBool(tmp2.XProperties("HiddenInSubPages")) Then
+        If drawnFigure.Layer IsNot ActiveDoc.ActiveLayer AndAlso drawnFigure.Layer.On AndAlso CBool(drawnFigure.XProperties("HiddenInSubPages")) Then
             cancel = True
             Exit Sub
         End If
@@ -229,7 +229,7 @@ Partial Public Class PlanDesign
 
         ElseIf TypeOf sender Is vdInsert AndAlso CType(sender, vdInsert).Block.Name.StartsWith("_frame_box") Then
 
-            If tmp2.Layer IsNot ActiveDoc.ActiveLayer Then
+            If drawnFigure.Layer IsNot ActiveDoc.ActiveLayer Then
                 cancel = True
                 Exit Sub
             End If
@@ -238,13 +238,13 @@ Partial Public Class PlanDesign
             ' Freezing entity draw events keeps the nested Draw from raising this handler
             ' again. Every Push here and below must be matched by a Pop.
             ActiveDoc.FreezeEntityDrawEvents.Push(True)
-            tmp2.Draw(render)
+            drawnFigure.Draw(render)
             ActiveDoc.FreezeEntityDrawEvents.Pop()
             Exit Sub
 
         ElseIf TypeOf sender Is vdMultiline Then
         ElseIf TypeOf sender Is vdInsert OrElse TypeOf sender Is BaseSymbol OrElse TypeOf sender Is vdPolyface Then
-            If CheckDrawBox(tmp2, render, cancel, False) Then
+            If CheckDrawBox(drawnFigure, render, cancel, False) Then
                 Exit Sub
             End If
         End If
