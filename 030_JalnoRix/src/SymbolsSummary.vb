@@ -328,10 +328,10 @@ Public Class SymbolsSummary
 
                 total += symbols.Item(bl)(nd)
             Next
-            Dim tmp1 As SymbolsSummaryReportData.SymbolSummaryRow = _data.SymbolSummary.NewRow
-            tmp1.Symbol = bl.XProperties("Name")
-            tmp1.Total = total
-            _data.SymbolSummary.Rows.Add(tmp1)
+            Dim summaryRow As SymbolsSummaryReportData.SymbolSummaryRow = _data.SymbolSummary.NewRow
+            summaryRow.Symbol = bl.XProperties("Name")
+            summaryRow.Total = total
+            _data.SymbolSummary.Rows.Add(summaryRow)
         Next
 
 
