@@ -331,7 +331,7 @@ Partial Public Class PlanDesign
         DataGridViewGroups.EndEdit()
 
 
-        Dim res = StartApplyMeasurements("Apply plan design measurements")
+        Dim applyState = StartApplyMeasurements("Apply plan design measurements")
 
         Dim changed_any As Boolean
         For Each g As vdGroup In Groups
@@ -342,7 +342,7 @@ Partial Public Class PlanDesign
 
 
         ' The three values from StartApplyMeasurements must be passed back unchanged.
-        EndApplyMeasurements(res(0), res(1), res(2), True)
+        EndApplyMeasurements(applyState(0), applyState(1), applyState(2), True)
 
         _main.Cursor = Cursors.Default
 
@@ -375,7 +375,7 @@ Partial Public Class PlanDesign
 
             UnderSaveUndoAction(Me, False, "Apply schematic changes")
             _main.Cursor = Cursors.WaitCursor
-            Dim res = StartApplyMeasurements("Apply plan prefix")
+            Dim applyState = StartApplyMeasurements("Apply plan prefix")
 
             For Each el In Tobe_renamed.Keys
                 el.PlanPrefix = Tobe_renamed(el)
@@ -404,7 +404,7 @@ Partial Public Class PlanDesign
             ' This pairs with BeginUpdate above and is reached only when something was renamed.
             _main.Treeview1.EndUpdate()
 
-            EndApplyMeasurements(res(0), res(1), res(2), False)
+            EndApplyMeasurements(applyState(0), applyState(1), applyState(2), False)
             _main.Cursor = Cursors.Default
         End If
 

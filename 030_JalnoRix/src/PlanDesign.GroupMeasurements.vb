@@ -194,9 +194,9 @@ Partial Public Class PlanDesign
         DataGridViewGroupWires.EndEdit()
         DataGridViewGroups.EndEdit()
 
-        Dim l0 = StartApplyMeasurements("Apply plan design measurements")
+        Dim applyState = StartApplyMeasurements("Apply plan design measurements")
         Dim s_changed As Boolean = ApplyGroupMeasurements(RedrawGroup)
-        EndApplyMeasurements(l0(0), l0(1), l0(2))
+        EndApplyMeasurements(applyState(0), applyState(1), applyState(2))
 
 
         If s_changed Then
@@ -264,9 +264,9 @@ Partial Public Class PlanDesign
         DataGridViewGroupWires.EndEdit()
         DataGridViewGroups.EndEdit()
 
-        Dim l0 = StartApplyMeasurements("Apply plan design measurements")
+        Dim applyState = StartApplyMeasurements("Apply plan design measurements")
         Dim s_changed As Boolean = ApplyGroupMeasurements(RedrawGroup, 2)
-        EndApplyMeasurements(l0(0), l0(1), l0(2))
+        EndApplyMeasurements(applyState(0), applyState(1), applyState(2))
 
 
         If s_changed Then
@@ -281,9 +281,9 @@ Partial Public Class PlanDesign
         DataGridViewGroupWires.EndEdit()
         DataGridViewGroups.EndEdit()
 
-        Dim l0 = StartApplyMeasurements("Apply plan design measurements")
+        Dim applyState = StartApplyMeasurements("Apply plan design measurements")
         Dim s_changed As Boolean = ApplyGroupMeasurements(RedrawGroup, 1)
-        EndApplyMeasurements(l0(0), l0(1), l0(2))
+        EndApplyMeasurements(applyState(0), applyState(1), applyState(2))
 
 
         If s_changed Then
