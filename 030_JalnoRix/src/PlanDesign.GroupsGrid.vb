@@ -23,7 +23,7 @@ Partial Public Class PlanDesign : Inherits UserControl
         ' Refreshes CircuitNameToNode first, so only groups that still name a circuit are
         ' measured.
         RefreshCircuits()
-        Dim undoLoop As List(Of Object) = StartApplyMeasurements("Apply plan design measurements")
+        Dim applyState As List(Of Object) = StartApplyMeasurements("Apply plan design measurements")
         Dim MeasurementsChanges As Boolean
         For Each mGroup As vdGroup In ActiveDoc.Groups
             If mGroup.Deleted = False AndAlso mGroup.Count > 0 AndAlso scir.CircuitNameToNode.ContainsKey(mGroup.Name) Then
@@ -33,9 +33,9 @@ Partial Public Class PlanDesign : Inherits UserControl
             End If
         Next
         ' The three values from StartApplyMeasurements are handed back in the same order.
-        EndApplyMeasurements(undoLoop.Item(0),
-                                 undoLoop.Item(1),
-                                 undoLoop.Item(2), True)
+        EndApplyMeasurements(applyState.Item(0),
+                                 applyState.Item(1),
+                                 applyState.Item(2), True)
     End Sub
 
     Private Sub ToolStripButtonXrefScale_Click(sender As Object, e As EventArgs) Handles ToolStripButtonXrefScale.Click

@@ -129,12 +129,12 @@ Public Class SymbolMeasurement
 
             UnderApplyMeasurements = True
 
-            Dim lres As List(Of Object) = _Plan.StartApplyMeasurements("Apply plan design measurements")
+            Dim applyState As List(Of Object) = _Plan.StartApplyMeasurements("Apply plan design measurements")
 
             _Plan.ApplyGroupMeasurements(_Symbol.Group, 0)
 
             ' Passes the first three items from StartApplyMeasurements back unchanged.
-            _Plan.EndApplyMeasurements(lres.Item(0), lres.Item(1), lres.Item(2), True)
+            _Plan.EndApplyMeasurements(applyState.Item(0), applyState.Item(1), applyState.Item(2), True)
 
             UnderApplyMeasurements = False
 
