@@ -358,14 +358,14 @@ namespace RenderFormats
 
             if (text[spos] != open)
                 return -1;
-            int s = 1;
+            int depth = 1;
             int skipstring=0;
             int i;
             for (i=spos+1 ; i <= epos ; i++)
             {
                 // The "_t:" key is recognised only at depth 1, so a type code on a nested object
                 // does not overwrite the outer one. Its value runs to the next comma.
-                if ((s == 1) && (i < epos -1) && (text.Substring(i,3) == "_t:"))
+                if ((depth == 1) && (i < epos -1) && (text.Substring(i,3) == "_t:"))
                 {
                     int iend=text.IndexOf(",", i,StringComparison.Ordinal);
                     if (iend != -1)
@@ -378,11 +378,11 @@ namespace RenderFormats
                 else if (skipstring % 2 == 0)
                 {
                     if (text[i] == open)
-                        s++;
+                        depth++;
                     else if (text[i] == close)
-                        s--;
+                        depth--;
 
-                    if (s == 0)
+                    if (depth == 0)
                         return i;
                 }
             }
