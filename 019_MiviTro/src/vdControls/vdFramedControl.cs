@@ -174,13 +174,13 @@ namespace vdControls
                 return;
             if (!act.IsVisible)
                 return;
-            string str = "";
+            string coordText = "";
             short stype = 0;
             // The osnap/ortho-adjusted point is moved from world into user coordinates, so the
             // display matches the user coordinate system and not the raw world values.
             gPoint pt1 = BaseControl.ActiveDocument.World2UserMatrix.Transform(act.OsnapOrthoMouseLocation);
             double x = pt1.x, y = pt1.y, z = pt1.z;
-            str = BaseControl.ActiveDocument.lunits.FormatLength(x) + " , " + BaseControl.ActiveDocument.lunits.FormatLength(y) + " , " + BaseControl.ActiveDocument.lunits.FormatLength(z);
+            coordText = BaseControl.ActiveDocument.lunits.FormatLength(x) + " , " + BaseControl.ActiveDocument.lunits.FormatLength(y) + " , " + BaseControl.ActiveDocument.lunits.FormatLength(z);
             if (this.DisplayPolarCoord)
             {
                 // Polar text is only possible while the action waits for a point and declares a
@@ -196,18 +196,18 @@ namespace vdControls
                         // cursor. For example, with the reference at (0,0) and the cursor at
                         // (3,4), the length is 5 and the angle is about 53.13 degrees.
                         double angle = Globals.GetAngle(pt2, pt1);
-                        double lenght = pt1.Distance3D(pt2);
-                        x = lenght;
+                        double length = pt1.Distance3D(pt2);
+                        x = length;
                         y = Globals.RadiansToDegrees(angle);
                         z = 0;
-                        str = BaseControl.ActiveDocument.lunits.FormatLength(lenght) + "<" + BaseControl.ActiveDocument.aunits.FormatAngle(angle);
+                        coordText = BaseControl.ActiveDocument.lunits.FormatLength(length) + "<" + BaseControl.ActiveDocument.aunits.FormatAngle(angle);
                     }
                 }
             }
-            // Subscribers to ChangeCoord may replace str through the ref parameter before it is
+            // Subscribers to ChangeCoord may replace coordText through the ref parameter before it is
             // shown.
-            this.OnChangeCoord(stype, x, y, z, ref str);
-            this.FillCoordDisplay(str);
+            this.OnChangeCoord(stype, x, y, z, ref coordText);
+            this.FillCoordDisplay(coordText);
         }
 
         /// <summary>
