@@ -516,11 +516,11 @@ namespace vdPropertyGrid
             // its previous objects.
             if (!IsValidSelectedObjectChange(this.SelectedItems.SelectedItem))
                 return;
-            object obj = this.SelectedItems.SelectedItem;
+            object selectedItem = this.SelectedItems.SelectedItem;
             vdBaseObjectExpandableObjectConverter.IsPropertiesReadOnly = this.ReadOnly;
-            if (obj is vdSelection)
+            if (selectedItem is vdSelection)
             {
-                vdSelection sel = obj as vdSelection;
+                vdSelection sel = selectedItem as vdSelection;
                 object[] array = new object[sel.Count];
                 int i = 0;
                 foreach (vdFigure fig in sel)
@@ -534,7 +534,7 @@ namespace vdPropertyGrid
             {
                 try
                 {
-                    pg.SelectedObject = obj;
+                    pg.SelectedObject = selectedItem;
                 }
                 catch { }
             }
