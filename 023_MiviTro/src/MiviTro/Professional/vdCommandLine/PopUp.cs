@@ -141,17 +141,17 @@ namespace MiviTro.Professional.vdCommandLine
 
         private int CalculateWidth()
         {
-            float lenght = 0f;
+            float width = 0f;
             Graphics g = list.CreateGraphics();
             foreach (vdCommandLine.Command command in mCommandLine.mcommands)
             {
-                float len = g.MeasureString(command.MainCommand, mPopupFormFont).Width;
-                lenght = Math.Max(lenght, len);
+                float textWidth = g.MeasureString(command.MainCommand, mPopupFormFont).Width;
+                width = Math.Max(width, textWidth);
             }
             // The extra 30 px leaves room for the 20 px icon offset used in list_DrawItem plus a
             // margin.
-            lenght += 30;
-            return (int)(lenght);
+            width += 30;
+            return (int)(width);
         }
 
         private int CalculateHeaderHeight()
