@@ -419,8 +419,8 @@ namespace vdShader
 
             // These context properties are saved here and restored once recording ends, so
             // building a list leaves the caller's drawing state unchanged.
-            double ptr = 0;
-            vdgl.GetPropertyValue(vdContext, PropertyTypeGet.TRANSPARENT_ORDER, ref ptr);
+            double currTransparentOrder = 0;
+            vdgl.GetPropertyValue(vdContext, PropertyTypeGet.TRANSPARENT_ORDER, ref currTransparentOrder);
             double currhastransp = 0;
             vdgl.GetPropertyValue(vdContext, PropertyTypeGet.HAS_TRANSPARENT, ref currhastransp);
             double currpolymode = 0;
@@ -454,7 +454,7 @@ namespace vdShader
 
             PopPenstyle();
             //reset the properties back
-            vdgl.SetPropertyValue(vdContext, PropertyType.TRANSPARENT_ORDER, new double[] { ptr });
+            vdgl.SetPropertyValue(vdContext, PropertyType.TRANSPARENT_ORDER, new double[] { currTransparentOrder });
             vdgl.SetPropertyValue(vdContext, PropertyType.HAS_TRANSPARENT, new double[] { currhastransp });
             vdgl.SetPropertyValue(vdContext, PropertyType.POLYGONMODE, new double[] { currpolymode });
             vdgl.SetPropertyValue(vdContext, PropertyType.DRAWEDGE_MODE, new double[] { currDRAWEDGE_MODE });
