@@ -806,11 +806,11 @@ namespace IxreNia
                 FileName = Wrapper.GetOpenFileNameDlg(1, "", 0) as string;
             this.mFileError = "";
             Wrapper.GenericError += Wrapper_GenericError;
-            bool b = Wrapper.Open(FileName);
+            bool opened = Wrapper.Open(FileName);
             Wrapper.GenericError -= Wrapper_GenericError;
             Wrapper.Redraw(false);
 
-            return b;
+            return opened;
         }
 
         /// <summary>
