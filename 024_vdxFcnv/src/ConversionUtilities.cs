@@ -1424,11 +1424,11 @@ namespace vdxFcnv
                         if (ret == 0)
                         {
                             document.SupportPath = document.SupportPath + ";" + System.IO.Path.GetDirectoryName(filename);
-                            bool b = document.Open(tempName);
+                            bool opened = document.Open(tempName);
                             // The clean-up runs only after a successful open. The DWF path above
                             // also zooms, but this path does not.
-                            if (b) documentConverter.ClearDocument(document);
-                            ret = b ? 0 : 1;
+                            if (opened) documentConverter.ClearDocument(document);
+                            ret = opened ? 0 : 1;
                         }
                     }
                     catch (Exception e) { document.RaiseGenericError("vdDocument.Open", e.Message); ret = 2; }
