@@ -566,21 +566,21 @@ namespace VdProControl
         private void UpdateLayout()
         {
             if (vdFramedControl == null || vdFramedControl.BaseControl.ActiveDocument == null) return;
-            bool b = false;
-            b = (mFrames & FrameDisplay.ShowLayoutPopupMenu) == FrameDisplay.ShowLayoutPopupMenu;
-            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.LayoutPopupMenu, b);
-            b = (mFrames & FrameDisplay.ShowCommandLine) == FrameDisplay.ShowCommandLine;
-            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.CommandLine, b);
-            b = (mFrames & FrameDisplay.ShowHorizontalScroll) == FrameDisplay.ShowHorizontalScroll;
-            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.HorizodalScroll, b);
-            b = (mFrames & FrameDisplay.ShowLayoutTab) == FrameDisplay.ShowLayoutTab;
-            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.LayoutTab, b);
-            b = (mFrames & FrameDisplay.ShowPropertyGrid) == FrameDisplay.ShowPropertyGrid;
-            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.PropertyGrid, b);
-            b = (mFrames & FrameDisplay.ShowStatusBar) == FrameDisplay.ShowStatusBar;
-            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.StatusBar, b);
-            b = (mFrames & FrameDisplay.ShowVerticalScroll) == FrameDisplay.ShowVerticalScroll;
-            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.VericalScroll, b);
+            bool show = false;
+            show = (mFrames & FrameDisplay.ShowLayoutPopupMenu) == FrameDisplay.ShowLayoutPopupMenu;
+            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.LayoutPopupMenu, show);
+            show = (mFrames & FrameDisplay.ShowCommandLine) == FrameDisplay.ShowCommandLine;
+            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.CommandLine, show);
+            show = (mFrames & FrameDisplay.ShowHorizontalScroll) == FrameDisplay.ShowHorizontalScroll;
+            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.HorizodalScroll, show);
+            show = (mFrames & FrameDisplay.ShowLayoutTab) == FrameDisplay.ShowLayoutTab;
+            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.LayoutTab, show);
+            show = (mFrames & FrameDisplay.ShowPropertyGrid) == FrameDisplay.ShowPropertyGrid;
+            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.PropertyGrid, show);
+            show = (mFrames & FrameDisplay.ShowStatusBar) == FrameDisplay.ShowStatusBar;
+            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.StatusBar, show);
+            show = (mFrames & FrameDisplay.ShowVerticalScroll) == FrameDisplay.ShowVerticalScroll;
+            vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.VericalScroll, show);
 
             vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.HorizodalScroll, ((mScrollBar & 1) == 1));
             vdFramedControl.SetLayoutStyle(vdControls.vdFramedControl.LayoutStyle.VericalScroll, ((mScrollBar & 2) == 2));
