@@ -765,8 +765,7 @@ namespace RevitLinkOM
                     {
                         try
                         {
-                            bool b = Convert.ToBoolean(supplied_by_source_param);
-                            _EOM_supplied_by_source = b;
+                            _EOM_supplied_by_source = Convert.ToBoolean(supplied_by_source_param);
                         }
                         catch (Exception e) { _EOM_supplied_by_source = false; }
                     }
