@@ -245,17 +245,17 @@ Partial Public Class RootContainer
             ' This second copy of the starting position is used to shift a single-source supply so
             ' the circuit stays visually where it was.
             Dim _pp As Object = DirectCast(Me.Circuit2, BaseOM)(False).Clone()
-            Dim treeNode2 As TreeNode = _supply.Supply.TreeNode
+            Dim feedingSupplyNode As TreeNode = _supply.Supply.TreeNode
             Dim orientationType As Type = DirectCast(Me.Circuit2, LayoutOM).Orientation.GetType()
             Dim index As Integer
 
             ' The undo step opens here and closes with the same index after the redraw. Every
             ' model change in between is undone as one unit.
             Me.Root.TreeView._RaiseNeedsBeginUndo("Reconnect orphaned distribution circuit", True, index)
-            Me.Root._put_to_root_node(DirectCast(treeNode2, supply))
+            Me.Root._put_to_root_node(DirectCast(feedingSupplyNode, supply))
             ' The old parent node is captured before the circuit's node is detached. It is deleted
             ' near the end, once the circuit no longer hangs from it.
-            Dim treeNode3 As TreeNode = (CType(Circuit2, CircuitOM)).TreeNode.Parent
+            Dim oldParentNode As TreeNode = (CType(Circuit2, CircuitOM)).TreeNode.Parent
             Me.Circuit2.Orphaned = False
             Me.Circuit2.Untethered = False
             Me.Circuit2._hide_disconnected_label()
@@ -271,9 +271,9 @@ Partial Public Class RootContainer
                 ' is not changed while it is being enumerated.
                 Dim spares As New List(Of spare)()
                 For Each child As Object In supplyNode.Nodes
-                    Dim treeNode4 As TreeNode = DirectCast(child, TreeNode)
-                    If treeNode4.TreeNodeType = TreeNode.EnumTreeNodeType.Spare Then
-                        Dim spareNode As spare = DirectCast(treeNode4, spare)
+                    Dim childNode As TreeNode = DirectCast(child, TreeNode)
+                    If childNode.TreeNodeType = TreeNode.EnumTreeNodeType.Spare Then
+                        Dim spareNode As spare = DirectCast(childNode, spare)
                         If spareNode._auto_node Then
                             spares.Add(spareNode)
                         End If
@@ -286,20 +286,20 @@ Partial Public Class RootContainer
 
                 ' The way index is converted to a tree index only after the auto spares are gone,
                 ' so it counts against the reduced node list.
-                Dim num As Integer = CInt(_supply._find_node_index_from_real_index_for_orphan_functions(CUInt(_supply_selection._index), Nothing))
-                Dim treeNode5 As TreeNode = supplyNode.Nodes(num)
+                Dim treeIndex As Integer = CInt(_supply._find_node_index_from_real_index_for_orphan_functions(CUInt(_supply_selection._index), Nothing))
+                Dim occupyingNode As TreeNode = supplyNode.Nodes(treeIndex)
                 ' The add/remove handler is off only while the occupying node is removed. It is
                 ' back on before the insert, so the insert is still handled.
                 supplyNode.Tag._disable_circuit_add_remove_handler = True
-                treeNode5.Remove()
+                occupyingNode.Remove()
                 supplyNode.Tag._disable_circuit_add_remove_handler = False
-                supplyNode.Nodes.Insert(num, source)
+                supplyNode.Nodes.Insert(treeIndex, source)
 
                 ' Connections are reset from the index of every circuit the supply still lists.
                 For Each at As element In supplyNode.Nodes
                     Dim c As CircuitOM = DirectCast(DirectCast(at, TreeNode).ExtendedTag, CircuitOM)
-                    Dim num2 As Integer = (DirectCast(supplyNode.ExtendedTag, LayoutOM))._index_of(c)
-                    If num2 >= 0 Then DirectCast(_supply, LayoutOM)._reset_connections_from_index(CUInt(num2))
+                    Dim circuitIndex As Integer = (DirectCast(supplyNode.ExtendedTag, LayoutOM))._index_of(c)
+                    If circuitIndex >= 0 Then DirectCast(_supply, LayoutOM)._reset_connections_from_index(CUInt(circuitIndex))
                 Next
 
                 Me.Root.TreeView.SelectedNode = source
@@ -312,16 +312,16 @@ Partial Public Class RootContainer
                 DirectCast(Me.Circuit2, CircuitOM).RetainOrientation = True
                 DirectCast(Me.Circuit2, CircuitOM).NoLayoutDependents = True
                 DirectCast(Me.Circuit2, CircuitOM).NoLayoutDependentsForce = True
-                Dim num3 As Integer = CInt(_supply._find_node_index_from_real_index(CUInt(_supply_selection._index), Nothing))
+                Dim nodeIndex As Integer = CInt(_supply._find_node_index_from_real_index(CUInt(_supply_selection._index), Nothing))
                 ' A spare way is reworked by _fix_spares_for_reconnection. Any other node at that
-                ' index is dropped. In both cases the circuit is then inserted at num3.
-                If supplyNode.Nodes(num3).TreeNodeType = TreeNode.EnumTreeNodeType.Spare Then
-                    Me.Root._fix_spares_for_reconnection(CType(_supply, CircuitOM), Circuit2, num3)
+                ' index is dropped. In both cases the circuit is then inserted at nodeIndex.
+                If supplyNode.Nodes(nodeIndex).TreeNodeType = TreeNode.EnumTreeNodeType.Spare Then
+                    Me.Root._fix_spares_for_reconnection(CType(_supply, CircuitOM), Circuit2, nodeIndex)
                 Else
-                    supplyNode.Nodes.RemoveAt(num3)
+                    supplyNode.Nodes.RemoveAt(nodeIndex)
                 End If
 
-                supplyNode.Nodes.Insert(num3, source)
+                supplyNode.Nodes.Insert(nodeIndex, source)
                 ElectricalOMCommon.Functions.SkipRaiseDrawConductor = False
                 ' The position is written back as a fresh clone after conductor drawing is
                 ' re-enabled, so the setter runs again with drawing on.
@@ -338,7 +338,7 @@ Partial Public Class RootContainer
                 End If
             End If
 
-            DirectCast(treeNode2, System.Windows.Forms.TreeNode).ExpandAll()
+            DirectCast(feedingSupplyNode, System.Windows.Forms.TreeNode).ExpandAll()
             ' If the circuit had its own layer entry but now shares the supply's layer, that layer
             ' is transferred when no other circuit remains on it, then removed.
             If Me.Root._contains_key(CType(Me.Circuit2, CircuitOM)) AndAlso DirectCast(_supply, BaseOM).Layer(False) Is DirectCast(Me.Circuit2, BaseOM).Layer(False) Then
@@ -383,9 +383,9 @@ Partial Public Class RootContainer
 
             ' The old parent is marked deleted and dropped from Atoms and the tree. This must
             ' follow the detach above so it does not take the circuit with it.
-            DirectCast(treeNode3.Tag, LayoutOM).Deleted = True
-            Me.Root.Atoms.Remove(DirectCast(treeNode3.Tag, CircuitOM))
-            treeNode3.Remove()
+            DirectCast(oldParentNode.Tag, LayoutOM).Deleted = True
+            Me.Root.Atoms.Remove(DirectCast(oldParentNode.Tag, CircuitOM))
+            oldParentNode.Remove()
             DirectCast(Me.Circuit2, LayoutOM)._RunLayout(True)
             ' Under a supply node the conductor is hidden. Under a switchboard, that board's
             ' layout is rerun.
@@ -529,9 +529,9 @@ Partial Public Class RootContainer
         ''' </summary>
         Private Function ComputeFacingGap(_mine As Outline, _theirs As Outline, _gap As Double) As Double
             If _mine Is Nothing OrElse _theirs Is Nothing Then Return 0
-            Dim num As Double = RootContainer._facing_edge(_theirs, Me.Vertical, Me.Reverse2, True, Me.Scale)
-            Dim num2 As Double = RootContainer._facing_edge(_mine, Me.Vertical, Me.Reverse2, False, Me.Scale)
-            Return System.Math.Max(0, _gap - Me.Scale * (num2 - num))
+            Dim theirEdge As Double = RootContainer._facing_edge(_theirs, Me.Vertical, Me.Reverse2, True, Me.Scale)
+            Dim myEdge As Double = RootContainer._facing_edge(_mine, Me.Vertical, Me.Reverse2, False, Me.Scale)
+            Return System.Math.Max(0, _gap - Me.Scale * (myEdge - theirEdge))
         End Function
 
         Friend Function GetAxisCoordinate(_c As CircuitOM) As Double
