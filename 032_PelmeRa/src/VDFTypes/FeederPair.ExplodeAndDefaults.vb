@@ -261,8 +261,8 @@ Partial Public Class FeederPair
     Public Overrides Function getUserDevices(Optional ByVal WithOutProperties As Boolean = False, Optional ByVal include_conductor As Boolean = False) As Generic.List(Of Device)
         Dim list As New Generic.List(Of Device)
 
-        Dim list1 = MyBase.getUserDevices(WithOutProperties, include_conductor)
-        If list1 IsNot Nothing Then list.AddRange(list1)
+        Dim baseDevices = MyBase.getUserDevices(WithOutProperties, include_conductor)
+        If baseDevices IsNot Nothing Then list.AddRange(baseDevices)
 
         For i As Integer = 0 To _number_ways_b - 1
 
@@ -299,8 +299,8 @@ Partial Public Class FeederPair
     Public Overrides Function getPlaceHolders() As Generic.List(Of Device)
         Dim list As New Generic.List(Of Device)
 
-        Dim list1 = MyBase.getPlaceHolders()
-        If list1 IsNot Nothing Then list.AddRange(list1)
+        Dim basePlaceHolders = MyBase.getPlaceHolders()
+        If basePlaceHolders IsNot Nothing Then list.AddRange(basePlaceHolders)
 
         For i As Integer = 0 To _number_ways_b - 1
 
@@ -555,26 +555,26 @@ Partial Public Class FeederPair
 
             ' Every cell on side two is laid out with the side two orientation, which is
             ' overridable and defaults to top.
-            For Each obj As Object In _devices_b
-                For Each cell In obj
-                    Dim obj1 = TryCast(cell, CustomFigure)
-                    If Not obj1 Is Nothing Then obj1._layout_dependents_figure(_side_b_orientation)
+            For Each wayDevices As Object In _devices_b
+                For Each cell In wayDevices
+                    Dim figure = TryCast(cell, CustomFigure)
+                    If Not figure Is Nothing Then figure._layout_dependents_figure(_side_b_orientation)
                 Next
             Next
 
 
-            For Each obj As Object In _conductor_extensions_b
-                For Each cell In obj
-                    Dim obj1 = TryCast(cell, CustomFigure)
-                    If Not obj1 Is Nothing Then obj1._layout_dependents_figure(_side_b_orientation)
+            For Each wayDevices As Object In _conductor_extensions_b
+                For Each cell In wayDevices
+                    Dim figure = TryCast(cell, CustomFigure)
+                    If Not figure Is Nothing Then figure._layout_dependents_figure(_side_b_orientation)
                 Next
             Next
 
 
-            For Each obj As Object In _external_devices_b
-                For Each cell In obj
-                    Dim obj1 = TryCast(cell, CustomFigure)
-                    If Not obj1 Is Nothing Then obj1._layout_dependents_figure(_side_b_orientation)
+            For Each wayDevices As Object In _external_devices_b
+                For Each cell In wayDevices
+                    Dim figure = TryCast(cell, CustomFigure)
+                    If Not figure Is Nothing Then figure._layout_dependents_figure(_side_b_orientation)
                 Next
             Next
 
@@ -605,9 +605,9 @@ Partial Public Class FeederPair
             bottom = Algo._bottom
             extension = Algo._bottom
 
-            For Each obj As BaseShape In _devices(idx)
-                Dim obj1 = TryCast(obj, CustomFigure)
-                If Not obj1 Is Nothing Then obj1._layout_dependents_figure(bottom)
+            For Each shape As BaseShape In _devices(idx)
+                Dim figure = TryCast(shape, CustomFigure)
+                If Not figure Is Nothing Then figure._layout_dependents_figure(bottom)
             Next
 
             Exit Sub
@@ -617,9 +617,9 @@ Partial Public Class FeederPair
             Dim top As Algo.Relative
             top = Algo._top
 
-            For Each obj As BaseShape In _devices_b(idx)
-                Dim obj1 = TryCast(obj, CustomFigure)
-                If Not obj1 Is Nothing Then obj1._layout_dependents_figure(_side_b_orientation)
+            For Each shape As BaseShape In _devices_b(idx)
+                Dim figure = TryCast(shape, CustomFigure)
+                If Not figure Is Nothing Then figure._layout_dependents_figure(_side_b_orientation)
             Next
 
         End If
