@@ -133,10 +133,10 @@ Namespace VDFTypes
             ' and _new_index are used for element access, while the Alt lookups and the removals
             ' take the raw index values.
             If Not _indexes_normalized Then
-                If side = 0 Then
+                If side = FeederSide.One Then
                     _index = other_feeder._normalize_index(index)
                 End If
-                If new_side = 0 Then
+                If new_side = FeederSide.One Then
                     _new_index = _normalize_index(new_index)
                 End If
             End If
@@ -152,7 +152,7 @@ Namespace VDFTypes
 
             _remove_all_devices(new_index, new_side)
 
-            If side = 0 Then
+            If side = FeederSide.One Then
                 alt_devices = other_feeder.AltDevices(index, _indexes_normalized)
             Else
                 alt_devices = other._devices_b
@@ -181,7 +181,7 @@ Namespace VDFTypes
                 nd._connections(_new_index) = alt_devices._connections(_index).Clone
             End If
             nd._suppress_event = False
-            If side = 0 Then
+            If side = FeederSide.One Then
                 alt_devices = other_feeder.AltConductorExtensions(index, _indexes_normalized)
             Else
                 alt_devices = other._conductor_extensions_b
@@ -206,7 +206,7 @@ Namespace VDFTypes
                 ncd._connections(_new_index) = alt_devices._connections(_index).Clone
             End If
 
-            If side = 0 Then
+            If side = FeederSide.One Then
                 alt_devices = other_feeder.AltExternalDevices(index, _indexes_normalized)
             Else
                 alt_devices = other._external_devices_b

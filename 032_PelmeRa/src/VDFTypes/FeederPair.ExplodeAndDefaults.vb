@@ -18,7 +18,7 @@ Partial Public Class FeederPair
     ''' Only FeederSide.One (passed to the base) and FeederSide.Two are handled. Any other side
     ''' value changes nothing beyond the undo check.
     ''' </summary>
-    Public Overrides Sub _resize(ByVal u As UInt32, Optional side As FeederSide = 0)
+    Public Overrides Sub _resize(ByVal u As UInt32, Optional side As FeederSide = FeederSide.One)
 
         _check_undo()
 
@@ -454,7 +454,7 @@ Partial Public Class FeederPair
     End Function
 
 
-    Public Overrides Sub _default_conductor_extensions(Optional ByVal side As FeederSide = 0)
+    Public Overrides Sub _default_conductor_extensions(Optional ByVal side As FeederSide = FeederSide.One)
 
         _check_undo()
 
@@ -468,12 +468,12 @@ Partial Public Class FeederPair
     End Sub
 
 
-    Public Overridable Function _default_devices_b(ByVal u As UInt32, Optional ByVal side As FeederSide = 0) As Object
+    Public Overridable Function _default_devices_b(ByVal u As UInt32, Optional ByVal side As FeederSide = FeederSide.One) As Object
         _check_undo()
         Return New LayoutDependentArrangement(u)
     End Function
 
-    Public Overrides Function _default_devices(ByVal u As UInt32, Optional ByVal side As FeederSide = 0) As Object
+    Public Overrides Function _default_devices(ByVal u As UInt32, Optional ByVal side As FeederSide = FeederSide.One) As Object
         _check_undo()
         Return New LayoutDependentArrangement(u)
     End Function
@@ -539,7 +539,7 @@ Partial Public Class FeederPair
     End Sub
 
 
-    Public Overrides Sub _layout_dependents_devices(Optional ByVal side As FeederSide = 0)
+    Public Overrides Sub _layout_dependents_devices(Optional ByVal side As FeederSide = FeederSide.One)
         _check_undo()
 
         If side = FeederSide.One Then
@@ -597,7 +597,7 @@ Partial Public Class FeederPair
     ''' Lays out only the device arrangement of way idx. Side one always lays out towards the
     ''' bottom, and side two uses _side_b_orientation.
     ''' </summary>
-    Public Overrides Sub _layout_dependents_devices(ByVal idx As UInt32, Optional ByVal side As FeederSide = 0)
+    Public Overrides Sub _layout_dependents_devices(ByVal idx As UInt32, Optional ByVal side As FeederSide = FeederSide.One)
         _check_undo()
 
         If side = FeederSide.One Then

@@ -160,7 +160,7 @@ Namespace VDFTypes
         ''' As throughout this class, every side value other than FeederSide.One selects the second
         ''' side.
         ''' </summary>
-        Public Overrides Function Ways(Optional ByVal _side As FeederSide = 0) As VDFTypes.Collection
+        Public Overrides Function Ways(Optional ByVal _side As FeederSide = FeederSide.One) As VDFTypes.Collection
             Select Case _side
                 Case FeederSide.One
                     Return MyBase.Ways(_side)
@@ -169,7 +169,7 @@ Namespace VDFTypes
             End Select
         End Function
 
-        Public Overrides Function HasWay(ByVal _index As UInteger, Optional ByVal _side As FeederSide = 0) As Boolean
+        Public Overrides Function HasWay(ByVal _index As UInteger, Optional ByVal _side As FeederSide = FeederSide.One) As Boolean
             Select Case _side
                 Case FeederSide.One
                     Return MyBase.HasWay(_index)
@@ -179,7 +179,7 @@ Namespace VDFTypes
             End Select
         End Function
 
-        Public Overrides Function Way(ByVal u As UShort, Optional ByVal side As FeederSide = 0) As gPoint
+        Public Overrides Function Way(ByVal u As UShort, Optional ByVal side As FeederSide = FeederSide.One) As gPoint
             Select Case side
                 Case FeederSide.One
                     Return MyBase.Way(u)
@@ -193,7 +193,7 @@ Namespace VDFTypes
             End Select
         End Function
 
-        Public Overrides Property Max(Optional ByVal side As FeederSide = 0) As gPoint
+        Public Overrides Property Max(Optional ByVal side As FeederSide = FeederSide.One) As gPoint
             Get
                 Select Case side
                     Case FeederSide.One
@@ -216,7 +216,7 @@ Namespace VDFTypes
 
 #Region "Old Implementation"
 
-        Protected Overrides Sub _set_way_visibility(Optional ByVal _side As FeederSide = 0)
+        Protected Overrides Sub _set_way_visibility(Optional ByVal _side As FeederSide = FeederSide.One)
 
             _check_undo()
             Select Case _side
@@ -234,7 +234,7 @@ Namespace VDFTypes
             End Select
         End Sub
 
-        Protected Overrides Sub _set_way_visibility_restricted(ByVal _top As Integer, Optional ByVal _side As FeederSide = 0)
+        Protected Overrides Sub _set_way_visibility_restricted(ByVal _top As Integer, Optional ByVal _side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case _side
                 Case FeederSide.One
@@ -259,7 +259,7 @@ Namespace VDFTypes
             Next
         End Sub
 
-        Public Overrides Sub _clear_ways_before(ByVal _index As UInteger, Optional ByVal _side As FeederSide = 0)
+        Public Overrides Sub _clear_ways_before(ByVal _index As UInteger, Optional ByVal _side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case _side
                 Case FeederSide.One
@@ -272,7 +272,7 @@ Namespace VDFTypes
             End Select
         End Sub
 
-        Public Overrides Sub _clear_ways_after(ByVal _index As UInteger, Optional ByVal _side As FeederSide = 0)
+        Public Overrides Sub _clear_ways_after(ByVal _index As UInteger, Optional ByVal _side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case _side
                 Case FeederSide.One
@@ -286,7 +286,7 @@ Namespace VDFTypes
             End Select
         End Sub
 
-        Public Overrides Sub _clear_way(ByVal _index As UInteger, Optional ByVal _side As FeederSide = 0)
+        Public Overrides Sub _clear_way(ByVal _index As UInteger, Optional ByVal _side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case _side
                 Case FeederSide.One
@@ -298,7 +298,7 @@ Namespace VDFTypes
             End Select
         End Sub
 
-        Public Overrides Sub _restore_way(ByVal _index As UInteger, Optional ByVal _side As FeederSide = 0)
+        Public Overrides Sub _restore_way(ByVal _index As UInteger, Optional ByVal _side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case _side
                 Case FeederSide.One
@@ -326,7 +326,7 @@ Namespace VDFTypes
             _forced_visible_external_devices_b.Clear()
         End Sub
 
-        Public Overrides Sub _unforce_appearance_of_external_devices(ByVal _index As UInteger, Optional ByVal _side As FeederSide = 0)
+        Public Overrides Sub _unforce_appearance_of_external_devices(ByVal _index As UInteger, Optional ByVal _side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case _side
                 Case FeederSide.One
@@ -337,7 +337,7 @@ Namespace VDFTypes
             End Select
         End Sub
 
-        Public Overrides Sub _force_appearance_of_external_devices(ByVal _index As UInteger, Optional ByVal _side As FeederSide = 0)
+        Public Overrides Sub _force_appearance_of_external_devices(ByVal _index As UInteger, Optional ByVal _side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case _side
                 Case FeederSide.One
@@ -348,7 +348,7 @@ Namespace VDFTypes
             End Select
         End Sub
 
-        Public Overrides Function _way_visible(ByVal _index As UInteger, Optional ByVal _side As FeederSide = 0)
+        Public Overrides Function _way_visible(ByVal _index As UInteger, Optional ByVal _side As FeederSide = FeederSide.One)
 
             Select Case _side
                 Case FeederSide.One
@@ -368,7 +368,7 @@ Namespace VDFTypes
 
 #Region "Ways labels offset"
 
-        Public Overrides Property WayOffset(Optional ByVal side As FeederSide = 0) As UInteger
+        Public Overrides Property WayOffset(Optional ByVal side As FeederSide = FeederSide.One) As UInteger
             Set(ByVal value As UInteger)
                 ' Only the setter records undo.
                 _check_undo()
@@ -396,7 +396,7 @@ Namespace VDFTypes
         ''' <summary>
         ''' Finds the indirect index of the device
         ''' </summary>
-        Public Overrides Sub _existing_cpd_position(ByVal index As UShort, ByRef lindex As Object, Optional ByVal side As FeederSide = 0, Optional ByRef _label_properties As LabelProperties = Nothing)
+        Public Overrides Sub _existing_cpd_position(ByVal index As UShort, ByRef lindex As Object, Optional ByVal side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
             Select Case side
                 Case FeederSide.One
                     MyBase._existing_cpd_position(index, lindex, side, _label_properties)
@@ -408,7 +408,7 @@ Namespace VDFTypes
         ''' <summary>
         ''' Finds the indirect index of the device
         ''' </summary>
-        Public Overrides Sub _existing_rcd_position(ByVal index As UShort, ByRef lindex As Object, Optional ByVal side As FeederSide = 0, Optional ByRef _label_properties As LabelProperties = Nothing)
+        Public Overrides Sub _existing_rcd_position(ByVal index As UShort, ByRef lindex As Object, Optional ByVal side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
             Select Case side
                 Case FeederSide.One
                     MyBase._existing_rcd_position(index, lindex, side, _label_properties)
@@ -420,7 +420,7 @@ Namespace VDFTypes
         ''' <summary>
         ''' Finds the indirect index of the device
         ''' </summary>
-        Public Overrides Sub _existing_gemcreader_position(ByVal index As UShort, ByRef lindex As Object, Optional ByVal side As FeederSide = 0, Optional ByRef _label_properties As LabelProperties = Nothing)
+        Public Overrides Sub _existing_gemcreader_position(ByVal index As UShort, ByRef lindex As Object, Optional ByVal side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
             Select Case side
                 Case FeederSide.One
                     MyBase._existing_gemcreader_position(index, lindex, side, _label_properties)
@@ -433,7 +433,7 @@ Namespace VDFTypes
 
 #Region "Breadth"
 
-        Public Overridable Function _get_breadths(Optional ByVal side As FeederSide = 0) As Double()
+        Public Overridable Function _get_breadths(Optional ByVal side As FeederSide = FeederSide.One) As Double()
             Select Case side
                 Case FeederSide.One
                     Return MyBase._get_breadths(FeederSide.One)
@@ -459,7 +459,7 @@ Namespace VDFTypes
 
 #Region "External Devices"
 
-        Public Overrides Sub _reposition_external_devices(ByVal u As Integer, Optional ByVal side As FeederSide = 0)
+        Public Overrides Sub _reposition_external_devices(ByVal u As Integer, Optional ByVal side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case side
                 Case FeederSide.One
@@ -477,7 +477,7 @@ Namespace VDFTypes
 
 #Region "Connections"
 
-        Public Overrides Function Connection(ByVal u As UShort, Optional ByVal side As FeederSide = 0) As gPoint
+        Public Overrides Function Connection(ByVal u As UShort, Optional ByVal side As FeederSide = FeederSide.One) As gPoint
             Select Case side
                 Case FeederSide.One
                     Return MyBase.Connection(u)
@@ -496,7 +496,7 @@ Namespace VDFTypes
         ''' </summary>
         ''' <param name="u">The way's index</param>
         ''' <returns>The point of the connection within the feeder</returns>
-        Public Overrides Function ConnectionInternal(ByVal u As UShort, Optional ByVal side As FeederSide = 0) As gPoint
+        Public Overrides Function ConnectionInternal(ByVal u As UShort, Optional ByVal side As FeederSide = FeederSide.One) As gPoint
             Select Case side
                 Case FeederSide.One
                     Return MyBase.ConnectionInternal(u)
@@ -516,7 +516,7 @@ Namespace VDFTypes
 
 #Region "Remove Devices"
 
-        Public Overrides Sub _unhook_device_handlers_from_list(ByVal list As LinkedList(Of BaseShape), Optional ByVal side As FeederSide = 0)
+        Public Overrides Sub _unhook_device_handlers_from_list(ByVal list As LinkedList(Of BaseShape), Optional ByVal side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case side
                 Case FeederSide.One
@@ -537,7 +537,7 @@ Namespace VDFTypes
 
 #Region "Positions"
 
-        Public Overrides Function _expand_if_necessary(ByVal _index As UInteger, Optional ByVal side As FeederSide = 0) As Boolean
+        Public Overrides Function _expand_if_necessary(ByVal _index As UInteger, Optional ByVal side As FeederSide = FeederSide.One) As Boolean
             _check_undo()
             Select Case side
                 Case FeederSide.One
@@ -554,7 +554,7 @@ Namespace VDFTypes
             End Select
         End Function
 
-        Public Overrides Sub _collapse_if_necessary(ByVal _index As UInteger, Optional ByVal side As FeederSide = 0)
+        Public Overrides Sub _collapse_if_necessary(ByVal _index As UInteger, Optional ByVal side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case side
                 Case FeederSide.One
@@ -720,7 +720,7 @@ Namespace VDFTypes
             End Select
         End Sub
 
-        Public Overrides Sub _replace_extensions(Optional ByVal side As FeederSide = 0)
+        Public Overrides Sub _replace_extensions(Optional ByVal side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case side
                 Case FeederSide.One
@@ -734,7 +734,7 @@ Namespace VDFTypes
             End Select
         End Sub
 
-        Public Overrides Sub _place_extension(ByVal u As UInteger, Optional ByVal side As FeederSide = 0)
+        Public Overrides Sub _place_extension(ByVal u As UInteger, Optional ByVal side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case side
                 Case FeederSide.One
@@ -765,7 +765,7 @@ Namespace VDFTypes
 
 #Region "Boxes"
 
-        Public Overrides Sub _device_boxes(ByVal box As Box, Optional ByVal side As FeederSide = 0)
+        Public Overrides Sub _device_boxes(ByVal box As Box, Optional ByVal side As FeederSide = FeederSide.One)
             Select Case side
                 Case FeederSide.One
                     MyBase._device_boxes(box, FeederSide.One)
@@ -792,7 +792,7 @@ Namespace VDFTypes
 
 #Region "Copy / Merge"
 
-        Public Overrides Sub _copy_ways(ByVal other_feeder As CustomFeeder, Optional ByVal side As FeederSide = 0)
+        Public Overrides Sub _copy_ways(ByVal other_feeder As CustomFeeder, Optional ByVal side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case side
                 Case FeederSide.One
@@ -815,7 +815,7 @@ Namespace VDFTypes
             End Select
         End Sub
 
-        Public Overrides Sub _copy_connections(ByVal other_feeder As CustomFeeder, Optional ByVal side As FeederSide = 0)
+        Public Overrides Sub _copy_connections(ByVal other_feeder As CustomFeeder, Optional ByVal side As FeederSide = FeederSide.One)
             _check_undo()
             Select Case side
                 Case FeederSide.One

@@ -433,7 +433,7 @@ Namespace VDFTypes
         End Function
         Public Overrides Sub _draw_ways(Optional side As FeederSide = FeederSide.One)
             _check_undo()
-            If side = 0 Then
+            If side = FeederSide.One Then
                 MyBase._draw_ways_internal(side)
             Else
                 If side = FeederSide.Two Then
