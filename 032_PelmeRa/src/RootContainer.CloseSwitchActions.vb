@@ -33,20 +33,20 @@ Partial Public Class RootContainer
 
         Functions.SkipRaiseDrawConductor = True
 
-        For Each tn1 As TreeNode In c.TreeNode.Nodes
-            If TypeOf tn1 Is ElectricalOMCommon.spare Then
-                Dim bl1 As ElectricalOMCommon.spare = tn1
-                If bl1.OccupiedBySwitchboard Then
-                    If bl1._auto_node Then
+        For Each wayNode As TreeNode In c.TreeNode.Nodes
+            If TypeOf wayNode Is ElectricalOMCommon.spare Then
+                Dim spareWay As ElectricalOMCommon.spare = wayNode
+                If spareWay.OccupiedBySwitchboard Then
+                    If spareWay._auto_node Then
 
                         ' A failure on one spare skips only that spare; the loop continues
                         ' with the rest.
                         Try
 
-                            Dim sb = CType(bl1.Switchboard, SwitchBoardOM)
+                            Dim sb = CType(spareWay.Switchboard, SwitchBoardOM)
                             sb = sb.ActiveSwitchboard
-                            Dim tn = CType(bl1.Switchboard.TreeNode, TreeNode)
-                            Dim ind As Integer = sb.Switchboards.IndexOf(bl1.Switchboard)
+                            Dim tn = CType(spareWay.Switchboard.TreeNode, TreeNode)
+                            Dim ind As Integer = sb.Switchboards.IndexOf(spareWay.Switchboard)
                             Dim count As Integer = 0
                             ' Supply indices for spare ways are offset by the number of ways.
                             ' A spare at position 2 in a board with 6 ways gives supply index
@@ -97,11 +97,11 @@ Partial Public Class RootContainer
         Dim _undo As Integer
 
         Dim sb = CType(g, SwitchBoardOM)
-        Dim bl1 As GripSelection = CType(_grip_selection(0), GripSelection)
+        Dim firstGrip As GripSelection = CType(_grip_selection(0), GripSelection)
 
         ' When the grip sits on the previous coupled device, the action applies to the board
         ' before this one.
-        If bl1.HasFlag(GripSelection.PreviousCoupledDevice) Then
+        If firstGrip.HasFlag(GripSelection.PreviousCoupledDevice) Then
 
             sb = sb._get_previous_switchboard()
         End If
@@ -376,20 +376,20 @@ Partial Public Class RootContainer
 
             If auto_close_all = False Then
                 TreeView.SelectedNode = g.ActiveSwitchboard.TreeNode
-                ' Only the first sibling of type 3 other than the selected node is removed,
-                ' and only when the parent is of type 0 and has more than one child.
-                If Not TreeView.SelectedNode Is Nothing AndAlso Not TreeView.SelectedNode.Parent Is Nothing AndAlso TreeView.SelectedNode.Parent.TreeNodeType = 0 Then
+                ' Only the first Spare sibling other than the selected node is removed,
+                ' and only when the parent is a Supply and has more than one child.
+                If Not TreeView.SelectedNode Is Nothing AndAlso Not TreeView.SelectedNode.Parent Is Nothing AndAlso TreeView.SelectedNode.Parent.TreeNodeType = TreeNode.EnumTreeNodeType.Supply Then
                     If TreeView.SelectedNode.Parent.Nodes.Count > 1 Then
 
-                        Dim nd1 As TreeNode = Nothing
+                        Dim nodeToRemove As TreeNode = Nothing
                         For Each nd As TreeNode In TreeView.SelectedNode.Parent.Nodes
-                            If nd IsNot TreeView.SelectedNode AndAlso nd.TreeNodeType = 3 Then
-                                nd1 = nd
+                            If nd IsNot TreeView.SelectedNode AndAlso nd.TreeNodeType = TreeNode.EnumTreeNodeType.Spare Then
+                                nodeToRemove = nd
                                 Exit For
                             End If
                         Next
-                        If Not nd1 Is Nothing Then
-                            nd1.Remove()
+                        If Not nodeToRemove Is Nothing Then
+                            nodeToRemove.Remove()
                         End If
                     End If
                 End If
