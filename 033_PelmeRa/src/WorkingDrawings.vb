@@ -85,7 +85,7 @@ Public Class WorkingDrawings
             Dim _local_node As ElectricalOMCommon.Tree.TreeNode = db.Nodes(_index)
             If _local_node.Name.StartsWith("Spare") Then
                 _first_spare = DirectCast(_local_node, ElectricalOMCommon.spare)
-            ElseIf _local_node.TreeNodeType = 2 Or _local_node.TreeNodeType = 1 Then
+            ElseIf _local_node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Or _local_node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Then
                 Exit For
             End If
         Next _index
@@ -637,7 +637,7 @@ Public Class WorkingDrawings
 
         For Each node As ElectricalOMCommon.Tree.TreeNode In db.Nodes
 
-            If node.TreeNodeType = 1 Or node.TreeNodeType = 2 Then
+            If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Or node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
 
                 Dim element As ElectricalOMCommon.element = node
 
@@ -690,7 +690,7 @@ Public Class WorkingDrawings
 
         For Each node As ElectricalOMCommon.Tree.TreeNode In db.Nodes
 
-            If node.TreeNodeType = 1 Or node.TreeNodeType = 2 Then
+            If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Or node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
 
                 Dim element As ElectricalOMCommon.element = node
 
@@ -841,9 +841,9 @@ Public Class WorkingDrawings
             Else
                 ' Spares pass the outer check by name. The inner check then separates real
                 ' circuits from spares.
-                If _local_tree_node.TreeNodeType = 1 Or _local_tree_node.TreeNodeType = 2 Or _local_tree_node.Name.StartsWith("Spare") Then
+                If _local_tree_node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Or _local_tree_node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Or _local_tree_node.Name.StartsWith("Spare") Then
                     Dim element As ElectricalOMCommon.element = _local_tree_node
-                    If element.TreeNodeType = 1 Or element.TreeNodeType = 2 Then
+                    If element.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Or element.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
 
                         If element.useCPD Then ' CPD exist 
                             Dim dbIncomersModuleNum As Integer = element.type
@@ -930,7 +930,7 @@ Public Class WorkingDrawings
 
                     _extension_board = TryCast(_circuit, Primitives.StandardExtensionBoardOM)
 
-                    If _extension_board Is Nothing AndAlso (_local_tree_node.TreeNodeType = 1 Or _local_tree_node.TreeNodeType = 2) Then
+                    If _extension_board Is Nothing AndAlso (_local_tree_node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Or _local_tree_node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB) Then
                         Dim node As ElectricalOMCommon.element = _local_tree_node
                         If node.use_rcd Then
                             Dim dbRCDModuleNum As Integer = node.type + 1
@@ -1217,7 +1217,7 @@ Public Class WorkingDrawings
             If Not _list_of_tree_node_drawn.Contains(_item) Then
                 Dim node As ElectricalOMCommon.Tree.TreeNode = _item
 
-                If node.TreeNodeType = 1 Or node.TreeNodeType = 2 Then
+                If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Or node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
 
                     Dim element As ElectricalOMCommon.element = node
 
