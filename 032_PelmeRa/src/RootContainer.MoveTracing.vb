@@ -229,10 +229,10 @@ Partial Public Class RootContainer
 
                                         If Not sp_nd Is Nothing Then
 
-                                            Dim su1 = TreeView.ZoomToNodeAllow
+                                            Dim savedZoomAllow = TreeView.ZoomToNodeAllow
                                             TreeView.ZoomToNodeAllow = False
                                             TreeView.SelectedNode = sp_nd
-                                            TreeView.ZoomToNodeAllow = su1
+                                            TreeView.ZoomToNodeAllow = savedZoomAllow
 
                                         Else
                                             TreeView.SelectedNode = Nothing
@@ -501,10 +501,10 @@ Partial Public Class RootContainer
 
                             cargo += " section " + swb_name + " " + box_name_fnc(_swb1) + ";"
 
-                            Dim grp1 = TryCast(_swb1, GroupOM)
-                            If grp1 IsNot Nothing AndAlso grp1.ListAllSwitchboards IsNot Nothing Then
+                            Dim sectionGroup = TryCast(_swb1, GroupOM)
+                            If sectionGroup IsNot Nothing AndAlso sectionGroup.ListAllSwitchboards IsNot Nothing Then
 
-                                For Each _item1 In grp1.ListAllSwitchboards
+                                For Each _item1 In sectionGroup.ListAllSwitchboards
 
                                     swb = TryCast(_item1, SwitchBoardOM)
                                     If swb IsNot Nothing Then
@@ -550,12 +550,12 @@ Partial Public Class RootContainer
 
                     For Each _item In _box.ListAllSwitchboards
 
-                        Dim b1 = TryCast(_item, SwitchBoardOM)
-                        If b1 IsNot Nothing AndAlso Not cargo.Contains(b1.ActiveSwitchboard) Then
+                        Dim fedBoard = TryCast(_item, SwitchBoardOM)
+                        If fedBoard IsNot Nothing AndAlso Not cargo.Contains(fedBoard.ActiveSwitchboard) Then
 
-                            cargo.Add(b1.ActiveSwitchboard)
+                            cargo.Add(fedBoard.ActiveSwitchboard)
 
-                            Dim switchboard = b1.ActiveSwitchboard
+                            Dim switchboard = fedBoard.ActiveSwitchboard
 
                         End If
 
@@ -631,9 +631,9 @@ Partial Public Class RootContainer
                     End Try
 
                     Dim incomer_way As UInteger
-                    Dim pt3 As gPoint = Nothing
+                    Dim reterminalPoint As gPoint = Nothing
                     Try
-                        pt3 = cir.Reterminal(loc, incomer_way)
+                        reterminalPoint = cir.Reterminal(loc, incomer_way)
 
                     Catch
 
@@ -660,7 +660,7 @@ Partial Public Class RootContainer
                              ": conductor " + print_point(pt) + " to " + print_point(ptc) + _
                              If(loc_manual, " reshaped", "") + _
                              If(route.Length > 0, ", route" + route, "") + _
-                             ", incomer " + print_point(pt3) + _
+                             ", incomer " + print_point(reterminalPoint) + _
                              ", devices " + devices.Trim + ";"
 
                 End If
