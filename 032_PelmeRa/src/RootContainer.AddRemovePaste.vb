@@ -472,9 +472,9 @@ Partial Public Class RootContainer
 						Try
 							' The tighter 0.001 point tolerance applies only to this vertex
 							' cleanup and is put back after it.
-							Dim tmp6 As Double = MiviTro.Geometry.Globals.DefaultPointEquality : MiviTro.Geometry.Globals.DefaultPointEquality = 0.001
+							Dim savedPointEquality As Double = MiviTro.Geometry.Globals.DefaultPointEquality : MiviTro.Geometry.Globals.DefaultPointEquality = 0.001
 							_ActivePolylineShape.Vertexes.RemoveInLinePoints() : _ActivePolylineShape.Vertexes.RemoveEqualPoints()
-							MiviTro.Geometry.Globals.DefaultPointEquality = tmp6
+							MiviTro.Geometry.Globals.DefaultPointEquality = savedPointEquality
 
 							' The cursor is moved into the polyline's own coordinates before the
 							' segment lookup.
