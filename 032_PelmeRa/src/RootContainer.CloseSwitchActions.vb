@@ -18,7 +18,6 @@ Partial Public Class RootContainer
         Dim _guid = _schematics_control._ptr_root.DisableRedraw
         _schematics_control.Cursor = Cursors.WaitCursor
 
-        'below solves the issue ESCH121
         If Functions._GlobalData._MainFormObject.SplashScreenManager1.IsSplashFormVisible Then
             Functions._GlobalData._MainFormObject.SplashScreenManager1.CloseWaitForm()
         End If
@@ -83,7 +82,6 @@ Partial Public Class RootContainer
         _schematics_control._ptr_root.EnableRedraw(_guid, True)
         _schematics_control.Cursor = Cursors.Default
 
-        'below solves the issue ESCH121
         If Functions._GlobalData._MainFormObject.SplashScreenManager1.IsSplashFormVisible Then
             Functions._GlobalData._MainFormObject.SplashScreenManager1.CloseWaitForm()
         End If

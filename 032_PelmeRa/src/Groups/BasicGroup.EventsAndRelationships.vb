@@ -61,7 +61,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
                                 If _sb.Switchboards(i) IsNot Nothing Then
                                     ' With a single module the label is taken even when its switch
                                     ' is open.
-                                    If _sb.GetIsClosedSwitch(i) OrElse _sb.Switchboards._ModulesCount = 1 Then 'BUG#4822
+                                    If _sb.GetIsClosedSwitch(i) OrElse _sb.Switchboards._ModulesCount = 1 Then
                                         Dim _include_in_list As Boolean = True
                                         If TypeOf _sb.Supplies(i).TreeNode Is supply Then
                                             ' A supply in a set of more than one parallel
@@ -126,7 +126,6 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {Class, FeederOM, N
         Internal._general_label(label)
     End Sub
 
-    'BUG#6072
     Public Overridable Sub GeneralDescription(Optional calcUpdate As Boolean = False) Implements Primitives.CircuitOM.GeneralDescription
 
     End Sub

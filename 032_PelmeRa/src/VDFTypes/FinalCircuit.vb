@@ -562,9 +562,7 @@ Namespace VDFTypes
     Public Overrides Sub _preparations()
 
         'needed to added this to validate scales before the scheduling starts
-        'this was added to fix this ticket
-        '3054 
-        '3053 Sometimes, if the final circuit is set to maximum height, it forces the load of the panel and all breakers. 
+        'Sometimes, if the final circuit is set to maximum height, it forces the load of the panel and all breakers. 
         'The label position of the ATS breakers becomes different because the height is different than the other breakers. 
         'The height of breaker at pos 14 should be the same, and then the height is not increased at this breaker.
         _check_preparations()
