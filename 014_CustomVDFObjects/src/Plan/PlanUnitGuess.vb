@@ -69,7 +69,7 @@ Public Module PlanUnitGuess
         Next
 
         Dim votes As New List(Of vdDocument.InsUnitsEnum)
-        Dim said As New List(Of String)
+        Dim evidenceTexts As New List(Of String)
 
         ' the drawing's width and height are the strongest clue
         If xs.Count >= 10 Then
@@ -78,25 +78,25 @@ Public Module PlanUnitGuess
             Dim h = Percentile(ys, 0.95) - Percentile(ys, 0.05)
             ' Metres need a width of 1 to 1,000 and millimetres 5,000 to 5,000,000. A size between
             ' 1,000 and 5,000 casts no vote.
-            Vote(votes, said, Math.Max(w, h), 1.0, 1.0E+3, 5000, 5000000.0, "drawing " & Num(w) & " x " & Num(h))
+            Vote(votes, evidenceTexts, Math.Max(w, h), 1.0, 1.0E+3, 5000, 5000000.0, "drawing " & Num(w) & " x " & Num(h))
         End If
         If lens.Count >= 10 Then
             lens.Sort()
             Dim Med As Double = Percentile(lens, 0.5)
-            Vote(votes, said, Med, 0.05, 20, 50, 20000, "lines " & Num(Med) & " long")
+            Vote(votes, evidenceTexts, Med, 0.05, 20, 50, 20000, "lines " & Num(Med) & " long")
         End If
         If texts.Count >= 3 Then
             texts.Sort()
             Dim med = Percentile(texts, 0.5)
-            Vote(votes, said, med, 0.02, 1, 50, 2000, "text " & Num(med) & " high")
+            Vote(votes, evidenceTexts, med, 0.02, 1, 50, 2000, "text " & Num(med) & " high")
         End If
         If dims.Count >= 3 Then
             dims.Sort()
             Dim med = Percentile(dims, 0.5)
-            Vote(votes, said, med, 0.05, 100, 200, 1000000.0, "dimensions " & Num(med))
+            Vote(votes, evidenceTexts, med, 0.05, 100, 200, 1000000.0, "dimensions " & Num(med))
         End If
 
-        r.Evidence = String.Join(", ", said)
+        r.Evidence = String.Join(", ", evidenceTexts)
         ' At least two clues must vote and all must agree, or the unit stays Unspecified. Evidence
         ' lists every clue that voted, even when no unit is chosen.
         If votes.Count >= 2 AndAlso votes.TrueForAll(Function(v) v = votes(0)) Then r.Units = votes(0)
@@ -107,14 +107,14 @@ Public Module PlanUnitGuess
     ''' Both ranges are inclusive and metres are tested first. A value outside both ranges adds
     ''' neither a vote nor evidence.
     ''' </summary>
-    Private Sub Vote(ByVal votes As List(Of vdDocument.InsUnitsEnum), ByVal said As List(Of String),
+    Private Sub Vote(ByVal votes As List(Of vdDocument.InsUnitsEnum), ByVal evidenceTexts As List(Of String),
                      ByVal v As Double, ByVal mLo As Double, ByVal mHi As Double,
                      ByVal mmLo As Double, ByVal mmHi As Double, ByVal text As String)
         ' does this size belong to metres, or to millimetres?
         If v >= mLo AndAlso v <= mHi Then
-            votes.Add(vdDocument.InsUnitsEnum.Meters) : said.Add(text)
+            votes.Add(vdDocument.InsUnitsEnum.Meters) : evidenceTexts.Add(text)
         ElseIf v >= mmLo AndAlso v <= mmHi Then
-            votes.Add(vdDocument.InsUnitsEnum.Millimeters) : said.Add(text)
+            votes.Add(vdDocument.InsUnitsEnum.Millimeters) : evidenceTexts.Add(text)
         End If
     End Sub
 
