@@ -582,8 +582,8 @@ Public Class PlanViewport
 
         ' The grip set is looked up by this composed name. When no such selection exists, the
         ' viewport counts as not gripped.
-        Dim loot As String = "VDGRIPSET_" & layout.Handle.ToStringValue() & If(layout.ActiveViewPort IsNot Nothing, layout.ActiveViewPort.Handle.ToStringValue(), "")
-        Dim grips As vdSelection = doc.Selections.FindName(loot)
+        Dim gripSetName As String = "VDGRIPSET_" & layout.Handle.ToStringValue() & If(layout.ActiveViewPort IsNot Nothing, layout.ActiveViewPort.Handle.ToStringValue(), "")
+        Dim grips As vdSelection = doc.Selections.FindName(gripSetName)
         Return grips IsNot Nothing AndAlso grips.FindItem(Me)
     End Function
 
@@ -924,10 +924,10 @@ Public Class PlanViewport
             ' the old placement. With ViewScale 2 and an unscaled, unrotated ECS, dx = 4 shifts
             ' SourceX by 2. Moving both Origin and the source this way leaves the page content
             ' where it was on the sheet while the frame moves over it.
-            Dim coocrds As Matrix = ViewMatrix().GetInvertion()
-            If coocrds Is Nothing Then Return
-            Dim before As gPoint = coocrds.Transform(New gPoint(0, 0, 0))
-            Dim after As gPoint = coocrds.Transform(New gPoint(dx, dy, 0))
+            Dim inverseView As Matrix = ViewMatrix().GetInvertion()
+            If inverseView Is Nothing Then Return
+            Dim before As gPoint = inverseView.Transform(New gPoint(0, 0, 0))
+            Dim after As gPoint = inverseView.Transform(New gPoint(dx, dy, 0))
             Origin = New gPoint(Origin.x + dx, Origin.y + dy, Origin.z)
             SourceX = mSourceX + (after.x - before.x)
             SourceY = mSourceY + (after.y - before.y)
