@@ -732,10 +732,10 @@ Namespace Plan
 
             ' Arrow blocks are drawn at 0.5 and their labels at 0.25 of the plan unit factor, so
             ' they keep the same size on the plan whatever the drawing units.
-            Dim ao As New MiviTro.Professional.vdFigures.vdInsert(doc, doc.Blocks.FindName(BaseSymbol.ArrowBlockName), New gPoint, rot, 0.5 * sf, 0.5 * sf, 1)
-            Dim at As New MiviTro.Professional.vdFigures.vdMText(doc, arrow_text, New gPoint, 0.25 * sf)
+            Dim endArrowInsert As New MiviTro.Professional.vdFigures.vdInsert(doc, doc.Blocks.FindName(BaseSymbol.ArrowBlockName), New gPoint, rot, 0.5 * sf, 0.5 * sf, 1)
+            Dim endArrowLabel As New MiviTro.Professional.vdFigures.vdMText(doc, arrow_text, New gPoint, 0.25 * sf)
 
-            _arrow = New GeneralSymbol(doc, ao, at, node, 0, elevation, False, "")
+            _arrow = New GeneralSymbol(doc, endArrowInsert, endArrowLabel, node, 0, elevation, False, "")
             _arrow.ShowSymbolText = vdFigure.VisibilityEnum.Visible
             _arrow.PrefixString = arrow_text
             If use_arrow = False Then
@@ -744,10 +744,10 @@ Namespace Plan
                 _arrow.visibility = vdFigure.VisibilityEnum.Visible
             End If
 
-            Dim ao1 As New MiviTro.Professional.vdFigures.vdInsert(doc, doc.Blocks.FindName(BaseSymbol.ArrowBlockName), New gPoint, rot, 0.5 * sf, 0.5 * sf, 1)
-            Dim at1 As New MiviTro.Professional.vdFigures.vdMText(doc, arrow_text, New gPoint, 0.25 * sf)
+            Dim startArrowInsert As New MiviTro.Professional.vdFigures.vdInsert(doc, doc.Blocks.FindName(BaseSymbol.ArrowBlockName), New gPoint, rot, 0.5 * sf, 0.5 * sf, 1)
+            Dim startArrowLabel As New MiviTro.Professional.vdFigures.vdMText(doc, arrow_text, New gPoint, 0.25 * sf)
 
-            _arrowStart = New GeneralSymbol(doc, ao1, at1, node, 0, elevation, False, "")
+            _arrowStart = New GeneralSymbol(doc, startArrowInsert, startArrowLabel, node, 0, elevation, False, "")
             _arrowStart.ShowSymbolText = vdFigure.VisibilityEnum.Visible
             _arrowStart.PrefixString = arrow_text
             ' The start arrow is always built but hidden, so UseArrowAtStart only has to show it
@@ -776,15 +776,15 @@ Namespace Plan
             ' Only visible arrows follow the transform. Hidden arrows keep their old placement
             ' until re-enabled, and UpdateInsertInsertionPoint then repositions them.
             If UseArrowAtEnd Then
-                Dim ga As GeneralSymbol = Arrow.Clone(Document)
-                ga.Transformby(mat)
-                Arrow = ga
+                Dim arrowCopy As GeneralSymbol = Arrow.Clone(Document)
+                arrowCopy.Transformby(mat)
+                Arrow = arrowCopy
             End If
 
             If UseArrowAtStart Then
-                Dim ga As GeneralSymbol = ArrowStart.Clone(Document)
-                ga.Transformby(mat)
-                ArrowStart = ga
+                Dim arrowCopy As GeneralSymbol = ArrowStart.Clone(Document)
+                arrowCopy.Transformby(mat)
+                ArrowStart = arrowCopy
             End If
 
             MyBase.Transformby(mat)
@@ -800,15 +800,15 @@ Namespace Plan
             m.ScaleMatrix(f, f, f)
 
             If Not UseArrowAtEnd AndAlso Not _arrow Is Nothing Then
-                Dim ga As GeneralSymbol = Arrow.Clone(Document)
-                ga.Transformby(m)
-                Arrow = ga
+                Dim arrowCopy As GeneralSymbol = Arrow.Clone(Document)
+                arrowCopy.Transformby(m)
+                Arrow = arrowCopy
             End If
 
             If Not UseArrowAtStart AndAlso Not _arrowStart Is Nothing Then
-                Dim ga As GeneralSymbol = ArrowStart.Clone(Document)
-                ga.Transformby(m)
-                ArrowStart = ga
+                Dim arrowCopy As GeneralSymbol = ArrowStart.Clone(Document)
+                arrowCopy.Transformby(m)
+                ArrowStart = arrowCopy
             End If
 
         End Sub
@@ -820,15 +820,15 @@ Namespace Plan
         Sub ResizeInPlace(ByVal f As Double)
 
             If Not _arrow Is Nothing AndAlso Not _arrow.Insert Is Nothing Then
-                Dim ga As GeneralSymbol = Arrow.Clone(Document)
-                ga.Transformby(PlanUnitRelabel.About(New gPoint(_arrow.Insert.InsertionPoint), f))
-                Arrow = ga
+                Dim arrowCopy As GeneralSymbol = Arrow.Clone(Document)
+                arrowCopy.Transformby(PlanUnitRelabel.About(New gPoint(_arrow.Insert.InsertionPoint), f))
+                Arrow = arrowCopy
             End If
 
             If Not _arrowStart Is Nothing AndAlso Not _arrowStart.Insert Is Nothing Then
-                Dim ga As GeneralSymbol = ArrowStart.Clone(Document)
-                ga.Transformby(PlanUnitRelabel.About(New gPoint(_arrowStart.Insert.InsertionPoint), f))
-                ArrowStart = ga
+                Dim arrowCopy As GeneralSymbol = ArrowStart.Clone(Document)
+                arrowCopy.Transformby(PlanUnitRelabel.About(New gPoint(_arrowStart.Insert.InsertionPoint), f))
+                ArrowStart = arrowCopy
             End If
 
             If Not _Insert Is Nothing Then
