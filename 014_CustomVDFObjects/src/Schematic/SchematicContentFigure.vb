@@ -436,22 +436,22 @@ Namespace Schematic
             Dim w As vdText = TryCast(t, vdText)
             If a Is Nothing AndAlso w Is Nothing Then Return
 
-            Dim radius As Double = If(a IsNot Nothing, a.Rotation, w.Rotation)
+            Dim textRotation As Double = If(a IsNot Nothing, a.Rotation, w.Rotation)
             ' a rotated or upside-down text is left as it is
-            If Math.Abs(Math.Sin(radius)) > 0.000001 OrElse Math.Cos(radius) < 0.0 Then Return
+            If Math.Abs(Math.Sin(textRotation)) > 0.000001 OrElse Math.Cos(textRotation) < 0.0 Then Return
 
             Dim h As Double = If(a IsNot Nothing, a.Height, w.Height)
             Dim bb As Box = t.BoundingBox
             If bb Is Nothing OrElse bb.IsEmpty OrElse h <= 0.0 Then Return
 
-            Dim bl As Double = h * 0.01 ' the smallest gap: a hair
+            Dim hairGap As Double = h * 0.01 ' the smallest gap: a hair
             ' The anchor sits two hairs inside the text's aligned end, so an edge touching that
             ' end is not taken as the text's own side.
-            Dim just As Integer = _justify_of(t)
+            Dim textJustify As Integer = _justify_of(t)
             ' the anchor of the text on its line
-            Dim k As Double = If(just = 2, bb.Max.x - bl * 2.0, If(just = 1, (bb.Min.x + bb.Max.x) / 2.0, bb.Min.x + bl * 2.0))
-            Dim xmin As Double = Double.MaxValue
-            Dim xmax As Double = Double.MinValue
+            Dim anchorX As Double = If(textJustify = 2, bb.Max.x - hairGap * 2.0, If(textJustify = 1, (bb.Min.x + bb.Max.x) / 2.0, bb.Min.x + hairGap * 2.0))
+            Dim rightEdge As Double = Double.MaxValue
+            Dim leftEdge As Double = Double.MinValue
 
             ' the nearest vertical edges right and left of the anchor
             For Each f As vdFigure In ents
@@ -460,31 +460,31 @@ Namespace Schematic
                     ' Only edges that reach within one text height above or below the text bound
                     ' its cell.
                     If v(2) < bb.Min.y - h OrElse v(1) > bb.Max.y + h Then Continue For
-                    If v(0) > k + bl AndAlso v(0) < xmin Then xmin = v(0)
-                    If v(0) < k - bl AndAlso v(0) > xmax Then xmax = v(0)
+                    If v(0) > anchorX + hairGap AndAlso v(0) < rightEdge Then rightEdge = v(0)
+                    If v(0) < anchorX - hairGap AndAlso v(0) > leftEdge Then leftEdge = v(0)
                 Next
             Next
             ' With no edge to the right there is nothing to push.
-            If xmin = Double.MaxValue Then Return
+            If rightEdge = Double.MaxValue Then Return
 
-            If xmax = Double.MinValue Then
+            If leftEdge = Double.MinValue Then
                 ' With no left edge, a left-justified text gets a notional edge half a height to
                 ' its left. Otherwise the right edge is mirrored about the anchor: anchor 10 and
                 ' right edge 14 give a left edge at 6.
-                xmax = If(just = 0, bb.Min.x - h * 0.5, 2.0 * k - xmin)
+                leftEdge = If(textJustify = 0, bb.Min.x - h * 0.5, 2.0 * anchorX - rightEdge)
             End If
 
             ' the widest other text in the same cell, and its right end
-            Dim wb As Double = 0.0
-            Dim rb As Double = Double.MinValue
+            Dim widestWidth As Double = 0.0
+            Dim widestRight As Double = Double.MinValue
             For Each f As vdFigure In ents
                 If f Is Nothing OrElse f.Deleted OrElse f Is t OrElse _text_of(f) Is Nothing Then Continue For
                 Dim fb As Box = f.BoundingBox
                 ' Counts texts lying between the two edges at any height, so in a column the
                 ' widest entry sets the margin.
-                If fb Is Nothing OrElse fb.IsEmpty OrElse fb.Min.x < xmax - bl OrElse fb.Max.x > xmin + bl Then Continue For
-                wb = Math.Max(wb, fb.Width)
-                rb = Math.Max(rb, fb.Max.x)
+                If fb Is Nothing OrElse fb.IsEmpty OrElse fb.Min.x < leftEdge - hairGap OrElse fb.Max.x > rightEdge + hairGap Then Continue For
+                widestWidth = Math.Max(widestWidth, fb.Width)
+                widestRight = Math.Max(widestRight, fb.Max.x)
             Next
 
             ' the margin between text and edge
@@ -493,10 +493,10 @@ Namespace Schematic
             ' the right edge. With no other text it takes its own gap to the left edge, at most
             ' one height. Other texts take half the slack the widest other text leaves in the
             ' cell.
-            If just = 0 Then
-                n = If(rb > Double.MinValue, xmin - rb, Math.Min(bb.Min.x - xmax, h))
-            ElseIf wb > 0.0 AndAlso xmin - xmax - wb > 0.0 Then
-                n = (xmin - xmax - wb) / 2.0
+            If textJustify = 0 Then
+                n = If(widestRight > Double.MinValue, rightEdge - widestRight, Math.Min(bb.Min.x - leftEdge, h))
+            ElseIf widestWidth > 0.0 AndAlso rightEdge - leftEdge - widestWidth > 0.0 Then
+                n = (rightEdge - leftEdge - widestWidth) / 2.0
             Else
                 n = h * 0.5
             End If
@@ -505,19 +505,19 @@ Namespace Schematic
 
             ' how far the right edge has to move
             Dim d As Double
-            If just = 0 Then
+            If textJustify = 0 Then
                 ' Example: text right end 52, margin 1 and right edge 50 give d = 3.
-                d = bb.Max.x + n - xmin
+                d = bb.Max.x + n - rightEdge
             Else
                 ' Example: text width 12, margin 1 and a cell 10 wide give d = 4.
-                d = bb.Width + 2.0 * n - (xmin - xmax)
+                d = bb.Width + 2.0 * n - (rightEdge - leftEdge)
             End If
             ' A text that already fits moves nothing.
-            If d <= bl Then Return
+            If d <= hairGap Then Return
 
             ' The cut sits a hair left of the right edge, so the edge itself moves despite
             ' rounding. Everything at or right of the cut shifts by d.
-            Dim cs As Double = xmin - bl
+            Dim cs As Double = rightEdge - hairGap
             Dim xf As New Matrix
             xf.TranslateMatrix(d, 0.0, 0.0)
             Dim xh As New Matrix
@@ -536,13 +536,13 @@ Namespace Schematic
                 Dim b As Box = f.BoundingBox
                 If b Is Nothing OrElse b.IsEmpty Then Continue For
                 Dim tk As Integer = _justify_of(f)
-                Dim bk As Double = If(tk = 2, b.Max.x - bl * 2.0, If(tk = 1, (b.Min.x + b.Max.x) / 2.0, b.Min.x + bl * 2.0))
+                Dim bk As Double = If(tk = 2, b.Max.x - hairGap * 2.0, If(tk = 1, (b.Min.x + b.Max.x) / 2.0, b.Min.x + hairGap * 2.0))
                 Dim sf As Double = Double.MinValue
                 Dim df As Double = Double.MaxValue
                 For Each v() As Double In e
-                    If v(2) < b.Min.y - bl OrElse v(1) > b.Max.y + bl Then Continue For
-                    If v(0) > bk + bl AndAlso v(0) < df Then df = v(0)
-                    If v(0) < bk - bl AndAlso v(0) > sf Then sf = v(0)
+                    If v(2) < b.Min.y - hairGap OrElse v(1) > b.Max.y + hairGap Then Continue For
+                    If v(0) > bk + hairGap AndAlso v(0) < df Then df = v(0)
+                    If v(0) < bk - hairGap AndAlso v(0) > sf Then sf = v(0)
                 Next
                 If sf <> Double.MinValue AndAlso df <> Double.MaxValue Then
                     ' a text in a cell: the whole cell moves, or its right edge does
