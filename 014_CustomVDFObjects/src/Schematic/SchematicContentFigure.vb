@@ -646,10 +646,10 @@ Namespace Schematic
             _take_read_figures(Document)
             If mContent Is Nothing Then Return Nothing
 
-            Dim b As vdFigure = Nothing
-            Dim d As Double = Double.MaxValue
-            Dim a As Double = Double.MaxValue
-            Dim c As Double = Double.MaxValue
+            Dim best As vdFigure = Nothing
+            Dim bestDistance As Double = Double.MaxValue
+            Dim bestArea As Double = Double.MaxValue
+            Dim bestCentreSq As Double = Double.MaxValue
             Dim m As Matrix = ECSMatrix
             For Each f As vdFigure In mContent
                 If f Is Nothing OrElse f.Deleted OrElse _text_of(f) Is Nothing Then Continue For
@@ -673,23 +673,23 @@ Namespace Schematic
                 ' A point inside the box has distance 0.
                 Dim dx As Double = Math.Max(0.0, Math.Max(x1 - point.X, point.X - x2))
                 Dim dy As Double = Math.Max(0.0, Math.Max(y1 - point.Y, point.Y - y2))
-                Dim d2 As Double = Math.Sqrt(dx * dx + dy * dy)
-                If d2 > pick Then Continue For
+                Dim boxDistance As Double = Math.Sqrt(dx * dx + dy * dy)
+                If boxDistance > pick Then Continue For
 
-                Dim a2 As Double = (x2 - x1) * (y2 - y1)
+                Dim boxArea As Double = (x2 - x1) * (y2 - y1)
                 Dim cx As Double = (x1 + x2) / 2.0 - point.X
                 Dim cy As Double = (y1 + y2) / 2.0 - point.Y
-                Dim c2 As Double = cx * cx + cy * cy
+                Dim centreDistanceSq As Double = cx * cx + cy * cy
                 ' When distances tie, an area more than 1% smaller wins. Within 1%, the nearer
                 ' centre wins. Example: areas 100 and 100.5 tie, so the centres decide.
-                If d2 < d OrElse (d2 = d AndAlso (a2 < a * 0.99 OrElse (a2 <= a * 1.01 AndAlso c2 < c))) Then
-                    d = d2
-                    a = a2
-                    c = c2
-                    b = f
+                If boxDistance < bestDistance OrElse (boxDistance = bestDistance AndAlso (boxArea < bestArea * 0.99 OrElse (boxArea <= bestArea * 1.01 AndAlso centreDistanceSq < bestCentreSq))) Then
+                    bestDistance = boxDistance
+                    bestArea = boxArea
+                    bestCentreSq = centreDistanceSq
+                    best = f
                 End If
             Next
-            Return b
+            Return best
         End Function
 
         ''' <summary>
