@@ -868,33 +868,33 @@ Namespace Schematic
         ' snapshot's layer, without the program's xproperties; each copy
         ' remembers the snapshot it came from.
         Public Overrides Function Explode() As vdEntities
-            Dim ee As New vdEntities
-            ee.SetUnRegisterDocument(Document)
+            Dim explodedCopies As New vdEntities
+            explodedCopies.SetUnRegisterDocument(Document)
 
             _take_read_figures(Document)
-            If mContent Is Nothing Then Return ee
+            If mContent Is Nothing Then Return explodedCopies
 
             Dim g As Matrix = ECSMatrix
             For Each f As vdFigure In mContent
                 If f Is Nothing OrElse f.Deleted Then Continue For
-                Dim c As vdFigure = TryCast(CType(f, vdPrimary).Clone(Document), vdFigure)
-                If c Is Nothing Then Continue For
+                Dim figureCopy As vdFigure = TryCast(CType(f, vdPrimary).Clone(Document), vdFigure)
+                If figureCopy Is Nothing Then Continue For
 
                 ' ECSMatrix brings each copy into world coordinates.
-                c.Transformby(g)
-                c.Layer = Layer
+                figureCopy.Transformby(g)
+                figureCopy.Layer = Layer
                 ' Exploded copies carry none of the program's tags, their text keys included.
                 For Each n As String In _program_xproperties
-                    Dim p As vdXProperty = c.XProperties.FindName(n)
-                    If p IsNot Nothing Then c.XProperties.RemoveItem(p)
+                    Dim p As vdXProperty = figureCopy.XProperties.FindName(n)
+                    If p IsNot Nothing Then figureCopy.XProperties.RemoveItem(p)
                 Next
 
-                ee.AddItem(c)
+                explodedCopies.AddItem(figureCopy)
                 ' The weak table links a copy back to this snapshot without keeping either one
                 ' alive.
-                _exploded_parts.Add(c, Me)
+                _exploded_parts.Add(figureCopy, Me)
             Next
-            Return ee
+            Return explodedCopies
         End Function
 
         ' exploded figure -> the snapshot it came from
