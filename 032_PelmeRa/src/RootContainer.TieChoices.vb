@@ -13,9 +13,9 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
         If _beside_records Is Nothing Then _beside_records = New Dictionary(Of SwitchBoardOM, BesideRecord)()
         Dim __record As BesideRecord = Nothing
         Dim _sense As Integer
-        Dim _a As Double = _facing_edge(_other, _upright, _after, True, _sense)
-        Dim _b As Double = _facing_edge(_outline, _upright, _after, False, _sense)
-        Dim _separation As Double = _sense * (_b - _a)
+        Dim _board_facing As Double = _facing_edge(_other, _upright, _after, True, _sense)
+        Dim _section_facing As Double = _facing_edge(_outline, _upright, _after, False, _sense)
+        Dim _separation As Double = _sense * (_section_facing - _board_facing)
         Dim _disjoint As Boolean = If(_upright, _outline.MaxX < _other.MinX OrElse _outline.MinX > _other.MaxX, _outline.MaxY < _other.MinY OrElse _outline.MinY > _other.MaxY)
         Dim _adjustment As Double = 0.0
         Dim _cause As String = ""
@@ -30,12 +30,12 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
             ' facing edge has moved toward the section. The other is how far the section's facing
             ' edge, taken relative to its location, has moved back toward the board. Movement away
             ' counts as zero.
-            Dim _grow As Double = Math.Max(0.0, _sense * (_a - __record.BoardEdge)) + Math.Max(0.0, -_sense * (_b - _record_b - __record.SectionEdge))
+            Dim _grow As Double = Math.Max(0.0, _sense * (_board_facing - __record.BoardEdge)) + Math.Max(0.0, -_sense * (_section_facing - _record_b - __record.SectionEdge))
             ' The section is pushed only by what grew, and never past a gap of 6. With the boards
             ' 4 apart and 5 grown, it moves 2; with 1 grown, it moves 1. A section that was
             ' already closer than 6 before anything grew is not pushed.
             _adjustment = Math.Min(Math.Max(0.0, 6.0 - _separation), _grow)
-            _cause = "boards " & Math.Round(_separation, 3) & " apart, grown " & Math.Round(_grow, 3) & " (edge " & Math.Round(_a, 3) & " was " & Math.Round(__record.BoardEdge, 3) & ")"
+            _cause = "boards " & Math.Round(_separation, 3) & " apart, grown " & Math.Round(_grow, 3) & " (edge " & Math.Round(_board_facing, 3) & " was " & Math.Round(__record.BoardEdge, 3) & ")"
             Dim _not_known As Func(Of CircuitOM, Boolean) = Function(_ac) Not __record.Parts.Contains(_ac)
             Dim _parts_board As List(Of CircuitOM) = _arrangement_parts(_board)
             Dim _parts_section As List(Of CircuitOM) = _arrangement_parts(_section)
