@@ -548,8 +548,7 @@ Partial Public Class RootContainer
         If Not Me._groups_coord.ContainsKey(_layer) Then Exit Sub
 
         If RootContainer._deserializing Then Return
-        Dim _res As Boolean = Me._begin_undo
-        If _res AndAlso Not Me._undo_history._has_layer_orderings(_layer) Then
+        If Me._begin_undo AndAlso Not Me._undo_history._has_layer_orderings(_layer) Then
             Me._add_undo_item(New LayerOrderingAction(Me, _layer, Me._groups_coord(_layer)))
         End If
     End Sub
@@ -558,8 +557,7 @@ Partial Public Class RootContainer
     ''' step.
     ''' </summary>
     Public Sub _copy_view_information_for_undo()
-        Dim _bool = Me._begin_undo
-        If _bool Then Me._add_undo_item(New ViewCenteringAction(Me))
+        If Me._begin_undo Then Me._add_undo_item(New ViewCenteringAction(Me))
     End Sub
     ''' <summary>
     ''' Only the first ordering snapshot in an undo step is kept, so later changes in the same
@@ -568,8 +566,7 @@ Partial Public Class RootContainer
     Public Sub _copy_orderings_for_undo()
 
         If RootContainer._deserializing Then Return
-        Dim _res As Boolean = Me._begin_undo
-        If _res AndAlso Not Me._undo_history._has_orderings Then
+        If Me._begin_undo AndAlso Not Me._undo_history._has_orderings Then
             Me._add_undo_item(New OrderingAction(Me, Me._groups_coord))
         End If
     End Sub
@@ -584,8 +581,7 @@ Partial Public Class RootContainer
 
         If RootContainer._deserializing Then Return
 
-        Dim _res As Boolean = Me._begin_undo
-        If _res AndAlso Not Me._undo_history._has_ties Then
+        If Me._begin_undo AndAlso Not Me._undo_history._has_ties Then
             Me._add_undo_item(New TiesAction(Me))
         End If
 
@@ -626,8 +622,7 @@ Partial Public Class RootContainer
     ''' </summary>
     Public Sub _copy_for_undo()
         If RootContainer._deserializing Then Exit Sub
-        Dim _res As Boolean = Me._begin_undo
-        If _res AndAlso Not Me._undo_history._has_replacements Then
+        If Me._begin_undo AndAlso Not Me._undo_history._has_replacements Then
             Me._add_undo_item(New RootContainerAction(Me))
         End If
     End Sub
