@@ -751,8 +751,7 @@ Namespace VDFTypes
             ' with its translation removed, then is snapped back to an orientation.
             Dim _directional_vector_param As Object = _vector_from_orientation(_r)
             Dim _directional_vector_param_ECS As gPoint = _inverse_ecs_transform(_directional_vector_param)
-            Dim _or As Object = _orientation_from_vector(_directional_vector_param_ECS)
-            Return _or
+            Return _orientation_from_vector(_directional_vector_param_ECS)
         End Function
         ''' <summary>
         ''' Note: ecs_transform is not used in order to respect directional vector length
@@ -880,8 +879,7 @@ Namespace VDFTypes
             ' Receiver-local orientation to world through the same translation-free ECS mapping.
             Dim _directional_vector_param As Object = _vector_from_orientation(_r)
             Dim _directional_vector_param_ECS As gPoint = _ecs_transform(_directional_vector_param)
-            Dim _rl As Object = _orientation_from_vector(_directional_vector_param_ECS)
-            Return _rl
+            Return _orientation_from_vector(_directional_vector_param_ECS)
         End Function
         ''' <summary>
         ''' Every device that updates labels according to orientation reimplement these labels
@@ -1821,8 +1819,7 @@ lpp:                If _element.Next Is Nothing Then Return _l
         End Sub
 #End Region
         Public Overridable Function _default_connection_from_orientation(ByVal box As Box, ByVal _orientation As Relative)
-            Dim _gp As gPoint = _mirror(_orientation).TerminalPoint(box)
-            Return _gp
+            Return _mirror(_orientation).TerminalPoint(box)
         End Function
 
         Public Function _default_connection(ByVal box As Box) As Object
