@@ -923,7 +923,7 @@ Namespace Plan
 
         Public Overrides Sub MatchProperties(ByVal _from As vdPrimary, ByVal thisdocument As vdDocument)
             ' Parts are cloned against the source's document, not thisdocument.
-            MyBase.MatchProperties(CType(_from, vdPrimary), _from.Document)
+            MyBase.MatchProperties(_from, _from.Document)
             Dim ws As WireLine = TryCast(_from, WireLine)
             If Not ws Is Nothing Then
                 WirePolyline = ws.WirePolyline.Clone(_from.Document)
