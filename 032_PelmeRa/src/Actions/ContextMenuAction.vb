@@ -49,7 +49,7 @@ Namespace Actions
         Protected Sub OnFinishAction(ByVal s As _MenuItem)
             ' The event reports the caption, the index and the Tag. Only this item's handler is
             ' removed, so the same item cannot fire twice, but its siblings still can.
-            RaiseEvent Finished(s, New ActionEventArg(CType(s, ToolStripItem).Text, CType(s, _MenuItem).caption_index, CType(s, ToolStripItem).Tag))
+            RaiseEvent Finished(s, New ActionEventArg(CType(s, ToolStripItem).Text, s.caption_index, CType(s, ToolStripItem).Tag))
             RemoveHandler CType(s, ToolStripItem).Click, AddressOf _menu_item_click_handler
         End Sub
         Public Sub _menu_item_click_handler(ByVal s As Object, ByVal e As EventArgs)

@@ -586,7 +586,7 @@ Namespace VDFTypes
                 _new_rect = New RectangleNoEvents()
                 ' Ways are created invisible, so only their positions matter.
                 _new_rect.visibility = vdFigure.VisibilityEnum.Invisible
-                Me._ways.shapes.Add(CType(_new_rect, BaseShape))
+                Me._ways.shapes.Add(_new_rect)
             Next
             If Not Me._final_circuit_standard_breadth = 0.0# Then
 

@@ -204,7 +204,7 @@ Namespace VDFTypes
                 ElseIf _ph = Phase.PhaseC Then
                     _prepare_label_rectangle(CType(_shapes(i), LabelRectangle), _wayindex, GetPhaseLabelL3())
                     _shapes_to_redraw.Add(_shapes(i))
-                ElseIf CType(_group, LayoutOM).Small3ph AndAlso _ph = Phase.Tripolar Then
+                ElseIf _group.Small3ph AndAlso _ph = Phase.Tripolar Then
                     ' Small three-phase boards label all three poles of a tripolar way "TP".
                     _prepare_label_rectangle(CType(_shapes(i), LabelRectangle), _wayindex, "TP")
                     _prepare_label_rectangle(CType(_shapes(i + 1), LabelRectangle), _wayindex, "TP")

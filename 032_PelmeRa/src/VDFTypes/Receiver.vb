@@ -1720,7 +1720,7 @@ lpp:                If _element.Next Is Nothing Then Return _l
             If el Is Nothing Then
                 _incomer_cpd = New Incomer("empty_conductor")
                 Return _incomer_cpd
-            ElseIf TypeOf el Is ElectricalOMCommon.element AndAlso CType(el, ElectricalOMCommon.element).HideConductor Then
+            ElseIf TypeOf el Is ElectricalOMCommon.element AndAlso el.HideConductor Then
                 _incomer_cpd = New Incomer("empty_conductor")
                 _incomer_cpd._pen_vdcolor = el.ExtendedTag.Internal._pen_vdcolor.Clone()
                 Return _incomer_cpd
