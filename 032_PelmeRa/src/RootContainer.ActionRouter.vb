@@ -235,7 +235,7 @@ Partial Public Class RootContainer
                         Dim _ind As UInteger = CUInt(State.Arguments(1))
 
                         ' State.Extra must be a CircuitOM here, or the cast fails.
-                        If CType(State.Extra, CircuitOM).Phase = Phase.ThreePhase Then
+                        If CType(State.Extra, CircuitOM).Phase = Phase.L1L2L3 Then
 
                             ' On a three-phase circuit, ways come in groups of three, and the
                             ' index is rounded down to the first way of its group. For example, 7
@@ -256,7 +256,7 @@ Partial Public Class RootContainer
 
                         Dim _ind As UInteger = CUInt(State.Arguments(1))
 
-                        If CType(State.Extra, CircuitOM).Phase = Phase.ThreePhase Then
+                        If CType(State.Extra, CircuitOM).Phase = Phase.L1L2L3 Then
 
                             _ind -= _ind Mod 3
 

@@ -100,7 +100,7 @@ Partial Public Class RootContainer
                         ' Three-phase ways are grouped in threes, so the index is rounded down
                         ' to the first way of its triple. For example, way 7 becomes 6 and way
                         ' 6 stays 6.
-                        If DirectCast(g, CircuitOM).Phase = ElectricalOMCommon.Elements.Phase.threephase Then
+                        If DirectCast(g, CircuitOM).Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                             _way -= _way Mod 3
                         End If
                         If g.Collapsed(_way) Then
@@ -637,7 +637,7 @@ Partial Public Class RootContainer
                                            Not _exclude_functions_floating AndAlso
                                            Not _exclude_functions_start_load})
                     ' Compact three-phase ways apply only to three-phase circuits.
-                    If _circuit.Phase = ElectricalOMCommon.Elements.Phase.threephase Then
+                    If _circuit.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                         _fun.Add(New Object() {"Set compacted 3ph ways", (Not _circuit.Small3ph AndAlso
                                                Not _exclude_functions_floating AndAlso
                                                Not _exclude_functions_start_load)})

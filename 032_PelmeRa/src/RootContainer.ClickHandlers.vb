@@ -372,7 +372,7 @@ Partial Public Class RootContainer
         Dim _circuit As CircuitOM
         Dim _rule As Boolean = True
         Dim _phase_offset As UInt32
-        If _group.Phase = ElectricalOMCommon.Elements.Phase.Three Then
+        If _group.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
             _phase_offset = index Mod 3  'for three-phase groups we need to offset the index to stay only on the whole sets
         Else
             _phase_offset = 0
@@ -386,7 +386,7 @@ Partial Public Class RootContainer
             ' The first slot checked accepts any circuit. Lower slots accept only a circuit
             ' whose phase is not Left, Center or Right. If nothing qualifies, the function
             ' returns Nothing.
-            If Not _circuit Is Nothing AndAlso (_rule Or Not (_circuit.Phase = ElectricalOMCommon.Elements.Phase.Left Or _circuit.Phase = ElectricalOMCommon.Elements.Phase.Center Or _circuit.Phase = ElectricalOMCommon.Elements.Phase.Right)) Then 'to handle a group that was supposed to be three-phase but morphed to single-phase
+            If Not _circuit Is Nothing AndAlso (_rule Or Not (_circuit.Phase = ElectricalOMCommon.Elements.Phase.L1 Or _circuit.Phase = ElectricalOMCommon.Elements.Phase.L2 Or _circuit.Phase = ElectricalOMCommon.Elements.Phase.L3)) Then 'to handle a group that was supposed to be three-phase but morphed to single-phase
                 Return _circuit
             End If
             _rule = False

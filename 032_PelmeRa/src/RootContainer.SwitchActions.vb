@@ -321,7 +321,7 @@ Partial Public Class RootContainer
                 Dim layout As LayoutOM = TryCast(removed, LayoutOM)
                 ' Regrow applies only to a small three-phase layout on a three-phase parent whose
                 ' node is a kind "0" board that is not a switchboard.
-                If layout IsNot Nothing AndAlso layout.Small3ph AndAlso CType(g, CircuitOM).Phase = Phase.ThreePhase AndAlso layout.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DistributionBoard Then
+                If layout IsNot Nothing AndAlso layout.Small3ph AndAlso CType(g, CircuitOM).Phase = Phase.L1L2L3 AndAlso layout.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DistributionBoard Then
                     Dim board As DistributionBoard = CType(layout.TreeNode, DistributionBoard)
                     If board.kind = "0" AndAlso Not board.isSwitchboard Then
                         layout.Regrow()

@@ -214,7 +214,7 @@ Partial Public Class RootContainer
                 ' A small three-phase business group supplying an L1N_L2N_L3N board is regrown
                 ' after the install.
                 If group.Small3ph AndAlso dbb.kind = Elements.KIND.Business AndAlso Not dbb.isSwitchboard Then
-                    If _switchboard.Phase = ElectricalOMCommon.Elements.Phase.L1N_L2N_L3N Then
+                    If _switchboard.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                         CType(board, ExposedLayoutOM).Regrow()
                     End If
                 End If

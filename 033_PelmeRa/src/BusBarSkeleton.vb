@@ -200,7 +200,7 @@ Imports MiviTro.Render
     ''' way is one module.
     ''' </summary>
     Public Function _modules_from_ways(ByVal _number_of_ways As UInt32) As UInt32
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             Return _number_of_ways * 3
         Else
             Return _number_of_ways
@@ -332,7 +332,7 @@ Imports MiviTro.Render
     End Sub
 
     Protected Sub _color_slot_rectangles()
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _color_slot_rectangles_three_phase()
         Else
             _color_slot_rectangles_single_phase()
@@ -403,7 +403,7 @@ Imports MiviTro.Render
     Protected Function _number_of_ways() As UInt32
         Dim _ways As UInt32 = _number_of_modules
 
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _ways = CUInt(_ways / 3)
         End If
 
@@ -432,7 +432,7 @@ Imports MiviTro.Render
         Dim _number_of_rows As UInt32 = CUInt(_number_of_modules / 2)
         Dim _rwise_breadth As Double = _row_section_size()
 
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _number_of_rows = CUInt(_number_of_rows / 3)
         End If
 
@@ -537,7 +537,7 @@ Imports MiviTro.Render
 
         Dim _number_of_phase_modules As UInt32 = _number_of_modules
 
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _number_of_phase_modules = CUInt(_number_of_phase_modules / 3)
         End If
 
@@ -599,7 +599,7 @@ Imports MiviTro.Render
         ' three.
         Dim _number_of_modules As UInt32 = Me._number_of_modules
 
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _number_of_modules = CUInt(_number_of_modules / 3)
         End If
 
@@ -671,7 +671,7 @@ Imports MiviTro.Render
         Dim _number_of_modules As UInt32 = Me._number_of_modules
         Dim _slots_per_column As UInt32 = 1
 
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _slots_per_column = 3
         End If
 
@@ -784,7 +784,7 @@ Imports MiviTro.Render
         Dim _number_of_ways As UInt32 = CUInt(Me._number_of_modules / 2)
         Dim _number_of_modules As UInt32 = Me._number_of_modules
         Dim _slots_per_column As UInt32 = 1
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _slots_per_column = 3
         End If
 
@@ -971,7 +971,7 @@ Imports MiviTro.Render
     End Sub
 
     Protected Sub _label_slots()
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _label_slots_three_ph()
         Else
             _label_slots_single_ph()
@@ -992,7 +992,7 @@ Imports MiviTro.Render
         Dim _column_breadth As Double = _column_section_size() / 3 / 2
         Dim _number_of_ways As UInt32 = _number_of_modules
 
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _number_of_ways = CUInt(_number_of_ways / 3)
         End If
 
@@ -1012,7 +1012,7 @@ Imports MiviTro.Render
         Dim _way_label As vdMText
         Dim _number_of_ways As UInt32 = _number_of_modules
 
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _number_of_ways = CUInt(_number_of_ways / 3)
         End If
 
@@ -1108,7 +1108,7 @@ Imports MiviTro.Render
     End Sub
 
     Protected Sub _create_phase_labels()
-        If _ph = Phase.LTHREE Then
+        If _ph = Phase.L1L2L3 Then
             _three_ph_way_labels_rectangles()
         Else
             _single_ph_way_labels_rectangles()

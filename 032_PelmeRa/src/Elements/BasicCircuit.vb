@@ -107,7 +107,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
                     ' Loop side key 1 covers all phases and the first two phases, and 3 covers the
                     ' rest. A distribution board with _TransformerInverter set forces 1.
                     ' PrepareForCopy derives the same key and both must stay in step.
-                    If Phase = ElectricalOMCommon.Elements.Phase.AllPhases Or Phase = ElectricalOMCommon.Elements.Phase.FirstPhase Or Phase = ElectricalOMCommon.Elements.Phase.SecondPhase Then
+                    If Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Or Phase = ElectricalOMCommon.Elements.Phase.L1 Or Phase = ElectricalOMCommon.Elements.Phase.L2 Then
                         loop_side_key = 1
                     Else
                         loop_side_key = 3
@@ -692,7 +692,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
 
                         Dim loop_side_key As UInteger
 
-                        If Phase = ElectricalOMCommon.Elements.Phase.AllPhases Or Phase = ElectricalOMCommon.Elements.Phase.FirstPhase Or Phase = ElectricalOMCommon.Elements.Phase.SecondPhase Then
+                        If Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Or Phase = ElectricalOMCommon.Elements.Phase.L1 Or Phase = ElectricalOMCommon.Elements.Phase.L2 Then
                             loop_side_key = 1
                         Else
                             loop_side_key = 3

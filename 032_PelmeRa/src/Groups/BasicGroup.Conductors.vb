@@ -212,17 +212,17 @@ Namespace Groups
                 If _node.type = Electrical.TypeMeasurement.SingleP Then
                     Return ElectricalOMCommon.Elements.Phase.L1
                 End If
-                Return ElectricalOMCommon.Elements.Phase.Tpp1
+                Return ElectricalOMCommon.Elements.Phase.L1
             ElseIf idx Mod 3 = 1 Then
                 If _node.type = Electrical.TypeMeasurement.SingleP Then
                     Return ElectricalOMCommon.Elements.Phase.L2
                 End If
-                Return ElectricalOMCommon.Elements.Phase.Tpp2
+                Return ElectricalOMCommon.Elements.Phase.L2
             Else
                 If _node.type = Electrical.TypeMeasurement.SingleP Then
                     Return ElectricalOMCommon.Elements.Phase.L3
                 End If
-                Return ElectricalOMCommon.Elements.Phase.Tpp3
+                Return ElectricalOMCommon.Elements.Phase.L3
             End If
         End Function
         Public ReadOnly Property EnumerateGroupItems As IEnumerator

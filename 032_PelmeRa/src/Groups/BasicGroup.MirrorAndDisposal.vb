@@ -295,7 +295,7 @@ Namespace Groups
 
         Protected Overridable Function _number() As UInteger
             ' This returns 3 for three-phase and 1 for every other phase.
-            If Phase = ElectricalOMCommon.Elements.Phase.ThreePhase Then
+            If Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                 Return 3UI
             Else
                 Return 1UI

@@ -142,13 +142,13 @@ Namespace Groups
                 ' empty, 5 three-phase, so 5 is used.
                 If AllSwitchboards(_index) Is Nothing Then
                     If _index > 0 AndAlso AllSwitchboards(_index - 1) IsNot Nothing Then
-                        If AllSwitchboards(_index - 1).Phase = Phase.three Then
+                        If AllSwitchboards(_index - 1).Phase = Phase.L1L2L3 Then
                             _idx -= 1
 
                         End If
 
                     ElseIf _index > 1 AndAlso AllSwitchboards(_index - 2) IsNot Nothing Then
-                        If AllSwitchboards(_index - 2).Phase = Phase.three Then
+                        If AllSwitchboards(_index - 2).Phase = Phase.L1L2L3 Then
                             _idx -= 2
 
                         End If
@@ -729,7 +729,7 @@ Namespace Groups
             ' by one, and the first new slot is returned. Example: length 12 in a three-phase
             ' group resizes to 15 and returns 12. The growth follows this group's phase, not
             ' _phase.
-            If p = Phase.three Then
+            If p = Phase.L1L2L3 Then
 
                 Dim i As Long = Atoms.Length + 3
                 Resize(i)
@@ -834,7 +834,7 @@ Namespace Groups
             Dim a As Integer
             'FALSE means alternating sides
             Dim _kind As UInteger = CObj(TreeNode).kind
-            Dim three As Boolean = (Phase = Phase.three)
+            Dim three As Boolean = (Phase = Phase.L1L2L3)
 
 
             Dim _phase As Phase
@@ -888,10 +888,10 @@ Namespace Groups
                         Select Case _phase
                             Case Phase.none, Phase.L1, Phase.L1L2
 
-                            Case Phase.threeInv, Phase.threeNeg, Phase.threeSwap
+                            Case Phase.L1L2L3
                                 a += 2
 
-                            Case Phase.three
+                            Case Phase.L1L2L3
                                 a += 2
 
                         End Select
@@ -925,10 +925,10 @@ Namespace Groups
                         Select Case _phase
                             Case Phase.none, Phase.L1, Phase.L1L2
 
-                            Case Phase.threeInv, Phase.threeNeg, Phase.threeSwap
+                            Case Phase.L1L2L3
                                 a += 2
 
-                            Case Phase.three
+                            Case Phase.L1L2L3
                                 a += 2
 
                         End Select
@@ -966,10 +966,10 @@ Namespace Groups
                             Select Case _phase
                                 Case Phase.none, Phase.L1, Phase.L1L2
 
-                                Case Phase.threeInv, Phase.threeNeg, Phase.threeSwap
+                                Case Phase.L1L2L3
                                     a += 2
 
-                                Case Phase.three
+                                Case Phase.L1L2L3
                                     a += 2
 
                             End Select
@@ -999,10 +999,10 @@ Namespace Groups
                         Select Case _phase
                             Case Phase.none, Phase.L1, Phase.L1L2
 
-                            Case Phase.threeInv, Phase.threeNeg, Phase.threeSwap
+                            Case Phase.L1L2L3
                                 a += 2
 
-                            Case Phase.three
+                            Case Phase.L1L2L3
                                 a += 2
 
                         End Select

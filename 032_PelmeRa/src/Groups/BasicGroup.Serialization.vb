@@ -685,7 +685,7 @@ Partial Public MustInherit Class BasicGroup(Of SourceType As {New, Class, Feeder
     Public Shared Function _num_from_phase(_ph As Phase) As UInteger
 
         ' R, S and T count as single-phase (1). Any other phase value gives 3.
-        If _ph = Phase.R Or _ph = Phase.S Or _ph = Phase.T Then
+        If _ph = Phase.L1 Or _ph = Phase.L2 Or _ph = Phase.L3 Then
 
             Return 1
 

@@ -148,7 +148,7 @@ Namespace Groups
             Get
                 ' The stored flag is kept whatever the phase, but it reads as True only for
                 ' three-phase. It comes back if the phase returns to three-phase.
-                Return Me._small3ph AndAlso Phase = Phase.ThreePhase
+                Return Me._small3ph AndAlso Phase = Phase.L1L2L3
             End Get
             Set(ByVal value As Boolean)
                 Me._small3ph = value

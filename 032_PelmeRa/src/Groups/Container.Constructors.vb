@@ -15,11 +15,11 @@ Namespace Groups
             Dim ph As ElectricalOMCommon.Elements.Phase
             Select Case index Mod 3
                 Case 0
-                    Return ElectricalOMCommon.Elements.Phase.R
+                    Return ElectricalOMCommon.Elements.Phase.L1
                 Case 1
-                    Return ElectricalOMCommon.Elements.Phase.S
+                    Return ElectricalOMCommon.Elements.Phase.L2
                 Case 2
-                    Return ElectricalOMCommon.Elements.Phase.T
+                    Return ElectricalOMCommon.Elements.Phase.L3
             End Select
             Return ph
         End Function

@@ -148,7 +148,7 @@ Namespace Groups
 					Select Case _obj.Phase
 						Case ElectricalOMCommon.Elements.Phase.L1, ElectricalOMCommon.Elements.Phase.L2, ElectricalOMCommon.Elements.Phase.L3
 							' Nothing to do
-						Case ElectricalOMCommon.Elements.Phase.TwoPhase, ElectricalOMCommon.Elements.Phase.TwoPhaseL1L2, ElectricalOMCommon.Elements.Phase.TwoPhaseL2L3, ElectricalOMCommon.Elements.Phase.TwoPhaseL3L1
+						Case ElectricalOMCommon.Elements.Phase.L1L2L3, ElectricalOMCommon.Elements.Phase.L1L2, ElectricalOMCommon.Elements.Phase.L2L3, ElectricalOMCommon.Elements.Phase.L1L3
 							i += 1
 							_occupied(i) = True
 							i += 1
@@ -189,7 +189,7 @@ Namespace Groups
 
 					phase = proposed_phase
 
-				Case ElectricalOMCommon.Elements.Phase.TwoPhase, ElectricalOMCommon.Elements.Phase.TwoPhaseL1L2, ElectricalOMCommon.Elements.Phase.TwoPhaseL2L3, ElectricalOMCommon.Elements.Phase.TwoPhaseL3L1
+				Case ElectricalOMCommon.Elements.Phase.L1L2L3, ElectricalOMCommon.Elements.Phase.L1L2, ElectricalOMCommon.Elements.Phase.L2L3, ElectricalOMCommon.Elements.Phase.L1L3
 					' The two extra ways must lie inside the container: idx 3 in 6 ways gives 5 <
 					' 6.
 					If (idx + 2 >= l) Then Return False
@@ -240,7 +240,7 @@ Namespace Groups
 			Select Case phase
 				Case ElectricalOMCommon.Elements.Phase.L1, ElectricalOMCommon.Elements.Phase.L2, ElectricalOMCommon.Elements.Phase.L3
 					' Nothing to do
-				Case ElectricalOMCommon.Elements.Phase.TwoPhase, ElectricalOMCommon.Elements.Phase.TwoPhaseL1L2, ElectricalOMCommon.Elements.Phase.TwoPhaseL2L3, ElectricalOMCommon.Elements.Phase.TwoPhaseL3L1
+				Case ElectricalOMCommon.Elements.Phase.L1L2L3, ElectricalOMCommon.Elements.Phase.L1L2, ElectricalOMCommon.Elements.Phase.L2L3, ElectricalOMCommon.Elements.Phase.L1L3
 					idx += 1
 					_occupied(idx) = True
 					idx += 1
@@ -253,7 +253,7 @@ Namespace Groups
 			Select Case phase
 				Case ElectricalOMCommon.Elements.Phase.L1, ElectricalOMCommon.Elements.Phase.L2, ElectricalOMCommon.Elements.Phase.L3
 					' Nothing to do
-				Case ElectricalOMCommon.Elements.Phase.TwoPhase, ElectricalOMCommon.Elements.Phase.TwoPhaseL1L2, ElectricalOMCommon.Elements.Phase.TwoPhaseL2L3, ElectricalOMCommon.Elements.Phase.TwoPhaseL3L1
+				Case ElectricalOMCommon.Elements.Phase.L1L2L3, ElectricalOMCommon.Elements.Phase.L1L2, ElectricalOMCommon.Elements.Phase.L2L3, ElectricalOMCommon.Elements.Phase.L1L3
 					idx += 1
 					_occupied(idx) = False
 					idx += 1

@@ -35,9 +35,9 @@ Public Class WayInformation
 
     Protected Function _three_phase_string(_way_string As String) As String
         If _spare IsNot Nothing Then
-            Return _spare.next_way.ToString & "." & ElectricalOMCommon.element._string_from_phase(Phase.THREEPHASE)
+            Return _spare.next_way.ToString & "." & ElectricalOMCommon.element._string_from_phase(Phase.L1L2L3)
         End If
-        Return _way_string.ToString & "." & ElectricalOMCommon.element._string_from_phase(Phase.THREEPHASE)
+        Return _way_string.ToString & "." & ElectricalOMCommon.element._string_from_phase(Phase.L1L2L3)
     End Function
     Public Overrides Function ToString() As String
         ' Adding at the end outranks a spare; with neither set the way and phase are shown.

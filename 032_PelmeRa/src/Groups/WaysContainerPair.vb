@@ -73,14 +73,14 @@ Namespace Groups
             If idx > ll - 1 Then Return False
             If _occupied(idx) Then Return False
             Select Case phase
-                Case ElectricalOMCommon.Elements.Phase.Phase1,
-                     ElectricalOMCommon.Elements.Phase.Phase2,
-                     ElectricalOMCommon.Elements.Phase.Phase3
+                Case ElectricalOMCommon.Elements.Phase.L1,
+                     ElectricalOMCommon.Elements.Phase.L2,
+                     ElectricalOMCommon.Elements.Phase.L3
                     phase = main_phase
-                Case ElectricalOMCommon.Elements.Phase.All,
-                     ElectricalOMCommon.Elements.Phase.Phase1_Phase2,
-                     ElectricalOMCommon.Elements.Phase.Phase2_Phase3,
-                     ElectricalOMCommon.Elements.Phase.Phase3_Phase1
+                Case ElectricalOMCommon.Elements.Phase.L1L2L3,
+                     ElectricalOMCommon.Elements.Phase.L1L2,
+                     ElectricalOMCommon.Elements.Phase.L2L3,
+                     ElectricalOMCommon.Elements.Phase.L1L3
                     ' A multi-pole device takes idx, idx + 1 and idx + 2, so all three must exist.
                     If idx + 2 >= ll Then Return False
                     ' The group must start on a multiple of 3, its two further slots must be free,

@@ -1024,7 +1024,7 @@ Namespace VDFTypes
             ' three-slot group.
             Dim _ph As ElectricalOMCommon.Elements.Phase = _find_phase(ref.TreeNode)
 
-            If _ph = ElectricalOMCommon.Elements.Phase.Phase_A OrElse _ph = ElectricalOMCommon.Elements.Phase.Phase_B OrElse _ph = ElectricalOMCommon.Elements.Phase.Phase_C Then
+            If _ph = ElectricalOMCommon.Elements.Phase.L1 OrElse _ph = ElectricalOMCommon.Elements.Phase.L2 OrElse _ph = ElectricalOMCommon.Elements.Phase.L3 Then
 
                 _shift_devices_down_single_phase(index, side)
 

@@ -299,7 +299,7 @@ Namespace VDFTypes
             Dim disconnect_symbol As String = "conductor_LLLNE"
             ' Only Phase.LLLNE uses the LLLNE conductor symbol; every other phase uses the LNE
             ' one.
-            If _phase <> Phase.LLLNE Then disconnect_symbol = "conductor_LNE_"
+            If _phase <> Phase.L1L2L3 Then disconnect_symbol = "conductor_LNE_"
             Dim _disconnect As New SPDCable(disconnect_symbol)
             _disconnect._apply_label_one("16mm²", True)
             ' The height is set and the label updated between the two applies.

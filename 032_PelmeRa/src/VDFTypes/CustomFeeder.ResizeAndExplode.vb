@@ -561,11 +561,11 @@ Namespace VDFTypes
 		''' </summary>
 		Protected Function _midpt(idx As UInteger, _pts() As gPoint, _phase As Phase)
 			Select Case _phase
-				Case Phase.A
+				Case Phase.L1
 					Return _avg(idx, _pts, 1)
-				Case Phase.B
+				Case Phase.L2
 					Return _avg(idx, _pts, 1)
-				Case Phase.C
+				Case Phase.L3
 					Return _avg(idx, _pts, 1)
 				Case Phase.L1L2L3
 					Return _avg(idx, _pts, 3)

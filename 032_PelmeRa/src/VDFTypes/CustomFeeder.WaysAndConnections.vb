@@ -67,7 +67,7 @@ Partial Public Class CustomFeeder
                     If TypeOf gr Is LeveledOM AndAlso Me IsNot Nothing AndAlso TypeOf Me Is LowerLeveledFeeder Then indGr = DirectCast(gr, LeveledOM)._fetch_index_global(CType(Me, LowerLeveledFeeder), i)
 
                     Dim circuit = gr._circuit_extended(indGr, False)
-					If circuit IsNot Nothing AndAlso circuit.Phase = ElectricalOMCommon.Elements.Phase.TwoPh Then
+					If circuit IsNot Nothing AndAlso circuit.Phase = ElectricalOMCommon.Elements.Phase.L1L2 Then
 						Dim bIsAcceptable As Boolean = True
 						If TypeOf (circuit.Internal) Is ExtensionBoard AndAlso CType(circuit, LayoutOM)._acting_extension Then
 							'only the main circuit knows and displays this text
@@ -79,7 +79,7 @@ Partial Public Class CustomFeeder
                                 ' the way _number_ways further on is also two-phase. On side Two
                                 ' it is never blanked.
                                 Dim circuit2 = gr._circuit_extended(indGr + _number_ways, False)
-                                If circuit2 IsNot Nothing AndAlso circuit2.Phase = ElectricalOMCommon.Elements.Phase.TwoPh Then
+                                If circuit2 IsNot Nothing AndAlso circuit2.Phase = ElectricalOMCommon.Elements.Phase.L1L2 Then
                                     bIsAcceptable = True
                                 End If
                             End If
@@ -101,7 +101,7 @@ Partial Public Class CustomFeeder
 			j=j+1
 			parity2=parity2+1
             If j Mod steps = 0 Then
-                If PH = ElectricalOMCommon.Elements.Phase.TwoPh Then
+                If PH = ElectricalOMCommon.Elements.Phase.L1L2 Then
                     parity2 += 3
                 Else
                     parity2 += 1
@@ -185,7 +185,7 @@ Partial Public Class CustomFeeder
 			' A circuit whose ExtensionBoard is acting as an extension is kept out of TP
 			' labelling, because only the main circuit shows that text.
 			main_as_extension = TypeOf circuit.Internal Is ExtensionBoard AndAlso CType(circuit, LayoutOM)._acting_extension
-			If grOM.Small3ph AndAlso circuit.Phase = ElectricalOMCommon.Elements.Phase.TwoPh AndAlso Not main_as_extension Then
+			If grOM.Small3ph AndAlso circuit.Phase = ElectricalOMCommon.Elements.Phase.L1L2 AndAlso Not main_as_extension Then
 				phase_constant = True
 				_ph_string = "TP"
                 ' A two-phase circuit on a Small3ph layout is labelled by its group of three ways,
@@ -342,7 +342,7 @@ Partial Public Class CustomFeeder
                 If TypeOf gr Is LeveledOM AndAlso Not Me Is Nothing AndAlso TypeOf Me Is LowerLeveledFeeder Then indGr = DirectCast(gr, LeveledOM)._fetch_index_global(CType(Me, LowerLeveledFeeder), i)
 
                 Dim circuit = gr._circuit_extended(indGr, False)
-				If Not circuit Is Nothing AndAlso circuit.Phase = ElectricalOMCommon.Elements.Phase.TwoPh Then
+				If Not circuit Is Nothing AndAlso circuit.Phase = ElectricalOMCommon.Elements.Phase.L1L2 Then
 					Dim bIsAcceptable As Boolean = True
 					If TypeOf (circuit.Internal) Is ExtensionBoard AndAlso CType(circuit, LayoutOM)._acting_extension Then
 						'only the main circuit knows and displays this text
@@ -351,7 +351,7 @@ Partial Public Class CustomFeeder
 						bIsAcceptable = False
 						If side = FeederSide.One Then
 							Dim circuit2 = gr._circuit_extended(indGr + _number_ways, False)
-							If Not circuit2 Is Nothing AndAlso circuit2.Phase = ElectricalOMCommon.Elements.Phase.TwoPh Then
+							If Not circuit2 Is Nothing AndAlso circuit2.Phase = ElectricalOMCommon.Elements.Phase.L1L2 Then
 								bIsAcceptable = True
 							End If
 						End If

@@ -68,7 +68,7 @@ Partial Public Class FeederPair
             Dim _node = CType(_circuit.TreeNode, element)
             With _node
                 If _group.Small3ph Then
-                    If _circuit.Phase = ElectricalOMCommon.Elements.Phase.LTP Then
+                    If _circuit.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                         Dim _adj = False
                         ' Indices at or above _number_ways belong to side two, and the facing way
                         ' is at the same position minus _number_ways. Side one looks the other
@@ -76,14 +76,14 @@ Partial Public Class FeederPair
                         If _w_index >= _number_ways Then
                             Dim _c2 = _group._circuit_extended(_w_index - _number_ways, False)
                             If _c2 IsNot Nothing Then
-                                If _c2.Phase = ElectricalOMCommon.Elements.Phase.LTP Then
+                                If _c2.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                                     _adj = True
                                 End If
                             End If
                         Else
                             Dim _c2 = _group._circuit_extended(_w_index + _number_ways, False)
                             If _c2 IsNot Nothing Then
-                                If _c2.Phase = ElectricalOMCommon.Elements.Phase.LTP Then
+                                If _c2.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                                     _adj = True
                                 End If
                             End If
@@ -240,12 +240,12 @@ Partial Public Class FeederPair
                     Dim _i_m = _i
                     Dim _circuit = _group._circuit_extended(_i_m, False)
                     If _circuit IsNot Nothing Then
-                        If _circuit.Phase = ElectricalOMCommon.Elements.Phase.LTP Then
+                        If _circuit.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                             Dim _adj = False
 
                             Dim _c2 = _group._circuit_extended(_i_m + _number_ways, False)
                             If _c2 IsNot Nothing Then
-                                If _c2.Phase = ElectricalOMCommon.Elements.Phase.LTP Then
+                                If _c2.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                                     _adj = True
                                 End If
                             End If

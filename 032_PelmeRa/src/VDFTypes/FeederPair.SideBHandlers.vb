@@ -674,7 +674,7 @@ Partial Public Class FeederPair
                 ' way, giving 3, 4, 5, 9, 10, 11.
                 Dim _start_node As UInteger = 1
                 Dim _phase As Phase = CType(ref.Phase, Phase)
-                If _phase = Phase.ph123 Then
+                If _phase = Phase.L1L2L3 Then
                     _start_node = 3
                 End If
                 Dim label As String
@@ -682,15 +682,15 @@ Partial Public Class FeederPair
                 Dim phasela As String
                 Dim node As UInteger
                 Select Case _phase
-                    Case Phase.ph1, Phase.ph2, Phase.ph3
+                    Case Phase.L1, Phase.L2, Phase.L3
                         node = 1
                         pn = True
                         Select Case _phase
-                            Case Phase.ph1
+                            Case Phase.L1
                                 phasela = GetPhaseLabelL1()
-                            Case Phase.ph2
+                            Case Phase.L2
                                 phasela = GetPhaseLabelL2()
-                            Case Phase.ph3
+                            Case Phase.L3
                                 phasela = GetPhaseLabelL3()
                         End Select
                     Case Else
@@ -720,13 +720,13 @@ Partial Public Class FeederPair
                         If _group.Small3ph Then
                             Dim _aindex As Integer = i
                             Dim found1 As CircuitOM = CType(_group, ExposedGroupOM)._circuit_extended(CUInt(_aindex))
-                            If found1 IsNot Nothing AndAlso found1.Phase = Phase.ph123 Then
+                            If found1 IsNot Nothing AndAlso found1.Phase = Phase.L1L2L3 Then
                                 Dim allowed_3 As Boolean = False
                                 If TypeOf found1.Internal Is ExtensionBoard AndAlso CType(found1, LayoutOM)._acting_extension Then
                                     allowed_3 = False
                                 Else
                                     Dim found2 As CircuitOM = CType(_group, ExposedGroupOM)._circuit_extended(CUInt(_aindex + _number_ways))
-                                    If found2 IsNot Nothing AndAlso found2.Phase = Phase.ph123 Then
+                                    If found2 IsNot Nothing AndAlso found2.Phase = Phase.L1L2L3 Then
                                         allowed_3 = True
 
                                     End If
@@ -750,7 +750,7 @@ Partial Public Class FeederPair
                     _start_node += 1UI
                     position += 1
                     If position Mod node = 0 Then
-                        If _phase = Phase.ph123 Then
+                        If _phase = Phase.L1L2L3 Then
                             _start_node += 3UI
                         Else
                             _start_node += 1UI

@@ -493,9 +493,9 @@ Namespace VDFTypes
 
                 Dim _left As Double = _mps._result_left(Me)
                 Dim _right As Double = _mps._result_right(Me)
-                If _phase = ElectricalOMCommon.Elements.Phase.R _
-                            OrElse _phase = ElectricalOMCommon.Elements.Phase.S _
-                            OrElse _phase = ElectricalOMCommon.Elements.Phase.T Then
+                If _phase = ElectricalOMCommon.Elements.Phase.L1 _
+                            OrElse _phase = ElectricalOMCommon.Elements.Phase.L2 _
+                            OrElse _phase = ElectricalOMCommon.Elements.Phase.L3 Then
 
                     Dim _way_width_half As Double = _way_width / 2
 
@@ -561,9 +561,9 @@ Namespace VDFTypes
                 End If
             Else
 
-                If _phase = ElectricalOMCommon.Elements.Phase.R _
-                           OrElse _phase = ElectricalOMCommon.Elements.Phase.S _
-                           OrElse _phase = ElectricalOMCommon.Elements.Phase.T Then
+                If _phase = ElectricalOMCommon.Elements.Phase.L1 _
+                           OrElse _phase = ElectricalOMCommon.Elements.Phase.L2 _
+                           OrElse _phase = ElectricalOMCommon.Elements.Phase.L3 Then
 
                     Dim _way_width_half As Double = _way_width / 2
 
@@ -613,9 +613,9 @@ Namespace VDFTypes
                 ' Here _is_three_phase stays True when the device's phase is R, S or T, or when it
                 ' has no ref.
                 If _device_ref IsNot Nothing _
-                  AndAlso Not (_device_ref.Phase = ElectricalOMCommon.Elements.Phase.R _
-                                    Or _device_ref.Phase = ElectricalOMCommon.Elements.Phase.S _
-                                    Or _device_ref.Phase = ElectricalOMCommon.Elements.Phase.T) _
+                  AndAlso Not (_device_ref.Phase = ElectricalOMCommon.Elements.Phase.L1 _
+                                    Or _device_ref.Phase = ElectricalOMCommon.Elements.Phase.L2 _
+                                    Or _device_ref.Phase = ElectricalOMCommon.Elements.Phase.L3) _
                   Then
                     _is_three_phase = False
                 End If
@@ -681,7 +681,7 @@ Namespace VDFTypes
             Dim _adjust_extension_width As Double = 1
             If TypeOf _ms.Internal Is MotorStarter Then
                 _small_three_phase = False
-                If CType(_ms, CircuitOM).Phase <> ElectricalOMCommon.Elements.Phase._3Phase Then
+                If CType(_ms, CircuitOM).Phase <> ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                     _adjust_extension_width = 1.85
                 End If
             End If
@@ -762,14 +762,14 @@ Namespace VDFTypes
 
                                 If _ms._circuit(_index_TEMP) IsNot Nothing Then
 
-                                    If _ms._circuit(_index_TEMP).Phase = ElectricalOMCommon.Elements.Phase._3Phase Then
+                                    If _ms._circuit(_index_TEMP).Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                                         Dim _allow_multiplier As Boolean = True
 
                                         If _pair Then
                                             _allow_multiplier = False
                                             Dim _next_single As CircuitOM = _ms._circuit(i + _number_ways)
 
-                                            If _next_single IsNot Nothing AndAlso _next_single.Phase = ElectricalOMCommon.Elements.Phase._3Phase Then
+                                            If _next_single IsNot Nothing AndAlso _next_single.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                                                 _allow_multiplier = True
                                             End If
                                         End If
@@ -851,13 +851,13 @@ Namespace VDFTypes
                                 If _db.Nodes.Count > _index_TEMP _
                                     AndAlso _db.Nodes.Item(_index_TEMP).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare _
                                     AndAlso CType(_db.Nodes.Item(_index_TEMP), ElectricalOMCommon.spare).OccupiedBySwitchboard _
-                                    AndAlso CType(CType(_db.Nodes.Item(_index_TEMP), ElectricalOMCommon.spare).Switchboard, SwitchBoardOM).Phase = ElectricalOMCommon.Elements.Phase._3Phase Then
+                                    AndAlso CType(CType(_db.Nodes.Item(_index_TEMP), ElectricalOMCommon.spare).Switchboard, SwitchBoardOM).Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
 
                                     Dim _allow_multiplier As Boolean = True
 
                                     If _pair Then
                                         _allow_multiplier = False
-                                        If _ms._circuit(j + _number_ways) IsNot Nothing AndAlso _ms._circuit(j + _number_ways).Phase = ElectricalOMCommon.Elements.Phase._3Phase Then
+                                        If _ms._circuit(j + _number_ways) IsNot Nothing AndAlso _ms._circuit(j + _number_ways).Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                                             _allow_multiplier = True
                                         End If
                                     End If
@@ -894,7 +894,7 @@ Namespace VDFTypes
                 ' When the last way counted was an attached device, or a three-phase device sits
                 ' on the third-from-last way, its trailing padding and half the single-source
                 ' label are taken back. The label trim below is then skipped.
-                If Not _dynamic_breadth OrElse (_last_phase = ElectricalOMCommon.Elements.Phase._3Phase AndAlso _last_index = _number_ways - 3) Then
+                If Not _dynamic_breadth OrElse (_last_phase = ElectricalOMCommon.Elements.Phase.L1L2L3 AndAlso _last_index = _number_ways - 3) Then
                     _breadth -= _padding
                     If TypeOf _last_device Is MultiPowerSource Then
                         Dim _mps As MultiPowerSource = CType(_last_device, MultiPowerSource)

@@ -509,7 +509,7 @@ Namespace VDFTypes
                                                     _way = _lbr._label_one.TextString
                                                     If _way.Contains(".") Then
                                                         _way = _way.Split(".")(0)
-                                                        If _g.Phase = ElectricalOMCommon.Elements.Phase.System3LN_ Then _way &= "." & GlobalData.PhaseLabelL1_DEF & "," & GlobalData.PhaseLabelL2_DEF & "," & GlobalData.PhaseLabelL3_DEF
+                                                        If _g.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then _way &= "." & GlobalData.PhaseLabelL1_DEF & "," & GlobalData.PhaseLabelL2_DEF & "," & GlobalData.PhaseLabelL3_DEF
                                                     End If
                                                 End If
                                                 If _way IsNot Nothing Then

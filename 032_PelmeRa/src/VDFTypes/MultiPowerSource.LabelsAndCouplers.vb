@@ -146,7 +146,7 @@ Namespace VDFTypes
             Dim _phase = [ref].Phase
             Dim _group As LayoutOM = [ref].Group
             ' Single-phase supplies are numbered by the base class.
-            If _phase = Phase.PhaseA OrElse _phase = Phase.PhaseB OrElse _phase = Phase.PhaseC Then
+            If _phase = Phase.L1 OrElse _phase = Phase.L2 OrElse _phase = Phase.L3 Then
                 MyBase._label_ways(side)
                 Exit Sub
             End If
@@ -195,16 +195,16 @@ Namespace VDFTypes
                 If e.IsPhPh Then
                     _prepare_label_rectangle(CType(_shapes(i), LabelRectangle), _wayindex, CType(element.PhaseLabelPhPh(e), String))
                     _shapes_to_redraw.Add(_shapes(i))
-                ElseIf _ph = Phase.PhaseA Then
+                ElseIf _ph = Phase.L1 Then
                     _prepare_label_rectangle(CType(_shapes(i), LabelRectangle), _wayindex, GetPhaseLabelL1())
                     _shapes_to_redraw.Add(_shapes(i))
-                ElseIf _ph = Phase.PhaseB Then
+                ElseIf _ph = Phase.L2 Then
                     _prepare_label_rectangle(CType(_shapes(i), LabelRectangle), _wayindex, GetPhaseLabelL2())
                     _shapes_to_redraw.Add(_shapes(i))
-                ElseIf _ph = Phase.PhaseC Then
+                ElseIf _ph = Phase.L3 Then
                     _prepare_label_rectangle(CType(_shapes(i), LabelRectangle), _wayindex, GetPhaseLabelL3())
                     _shapes_to_redraw.Add(_shapes(i))
-                ElseIf _group.Small3ph AndAlso _ph = Phase.Tripolar Then
+                ElseIf _group.Small3ph AndAlso _ph = Phase.L1L2L3 Then
                     ' Small three-phase boards label all three poles of a tripolar way "TP".
                     _prepare_label_rectangle(CType(_shapes(i), LabelRectangle), _wayindex, "TP")
                     _prepare_label_rectangle(CType(_shapes(i + 1), LabelRectangle), _wayindex, "TP")

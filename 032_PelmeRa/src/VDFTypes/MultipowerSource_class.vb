@@ -134,9 +134,9 @@ Partial Public Class MultiPowerSource
         Dim _res As Box = MyBase._box_for_extent()
         If [ref] IsNot Nothing Then
             Dim _phase As Phase = [ref].Phase
-            If _phase = Phase.A OrElse
-                        _phase = Phase.B OrElse
-                       _phase = Phase.C Then
+            If _phase = Phase.L1 OrElse
+                        _phase = Phase.L2 OrElse
+                       _phase = Phase.L3 Then
                 ' For phase A, B or C with a second external way holding devices, the extent is
                 ' widened by half the width of the Switch in way 0. Example: a switch 4 wide adds
                 ' 2.
