@@ -38,7 +38,7 @@ Public Class LabelRectangleNeutral
         Dim enu As SerializationInfoEnumerator = info.GetEnumerator()
 
         While enu.MoveNext()
-            Dim entry As SerializationEntry = DirectCast(enu.Current, SerializationEntry)
+            Dim entry As SerializationEntry = enu.Current
             If entry.Name = "_pl_newtral" Then
                 _pl_newtral = _deserialize(Of vdPolyline)(info.GetValue("_pl_newtral", GetType(Byte())))
             ElseIf entry.Name = "_side" Then
