@@ -2183,7 +2183,7 @@ Partial Public Class RootContainer
 
                             For Each node In CType(State.Container.TreeView, TreeViewMS).SelectedNodeList()
 
-                                If node.TreeNodeType = TreeNode.EnumTreeNodeType.FINAL_CIRCUIT AndAlso node.ExtendedTag IsNot cir Then
+                                If node.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso node.ExtendedTag IsNot cir Then
 
                                     _new_selection.Add(CType(node.ExtendedTag, CircuitOM))
 
@@ -2223,7 +2223,7 @@ Partial Public Class RootContainer
 
                             For Each node In CType(State.Container.TreeView, TreeViewMS).SelectedNodeList()
 
-                                If node.TreeNodeType = TreeNode.EnumTreeNodeType.FINAL_CIRCUIT AndAlso node.ExtendedTag IsNot cir Then
+                                If node.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso node.ExtendedTag IsNot cir Then
 
                                     _new_selection.Add(CType(node.ExtendedTag, CircuitOM))
 

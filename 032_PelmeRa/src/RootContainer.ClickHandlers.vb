@@ -237,9 +237,9 @@ Partial Public Class RootContainer
                 ' Groups, distributions and floating finals are routed as DistributionCircuit
                 ' through the graphic of their source. Other finals are routed as Element only
                 ' when their graphic is a FinalCircuit or an SPD.
-                If (TreeView.SelectedNode.TreeNodeType = ElectricalOMCommon.element.EnumTreeNodeType.Group OrElse
+                If (TreeView.SelectedNode.TreeNodeType = ElectricalOMCommon.element.EnumTreeNodeType.DB OrElse
                         TreeView.SelectedNode.TreeNodeType = ElectricalOMCommon.element.EnumTreeNodeType.Distribution OrElse
-                        (TreeView.SelectedNode.TreeNodeType = ElectricalOMCommon.element.EnumTreeNodeType.Final AndAlso DirectCast(TreeView.SelectedNode, ElectricalOMCommon.element).Floating)) AndAlso
+                        (TreeView.SelectedNode.TreeNodeType = ElectricalOMCommon.element.EnumTreeNodeType.FC AndAlso DirectCast(TreeView.SelectedNode, ElectricalOMCommon.element).Floating)) AndAlso
                         TypeOf TreeView.SelectedNode.ExtendedTag.source Is PelmeRa.Primitives.CircuitOM Then
                     Dim cir As Object = TreeView.SelectedNode.ExtendedTag.source._graphic
                     ' An X of zero or less means no location was given. In that case the
@@ -258,7 +258,7 @@ Partial Public Class RootContainer
                     Else
                         Click_Hndler_From_Circuit(cir.ref, _click, New Object() {PelmeRa.Primitives.GripSelection.DistributionCircuit}, False)
                     End If
-                ElseIf TreeView.SelectedNode.TreeNodeType = ElectricalOMCommon.element.EnumTreeNodeType.Final Then
+                ElseIf TreeView.SelectedNode.TreeNodeType = ElectricalOMCommon.element.EnumTreeNodeType.FC Then
                     If TypeOf TreeView.SelectedNode.ExtendedTag._graphic Is FinalCircuit OrElse
                             TypeOf TreeView.SelectedNode.ExtendedTag._graphic Is SPD Then
                         Dim cir As Object = TreeView.SelectedNode.ExtendedTag._graphic

@@ -425,7 +425,7 @@ Partial Public Class RootContainer
 
             ' Only circuit tree nodes are processed. Each one relays its own board, so a board
             ' with several selected circuits is laid out several times.
-            If _circuit.TreeNode.TreeNodeType = TreeNode.EnumTreeNodeType.Circuit Then
+            If _circuit.TreeNode.TreeNodeType = TreeNode.EnumTreeNodeType.DB Then
 
 
                 Dim _group As Primitives.LayoutOM = _circuit.Group
@@ -463,7 +463,7 @@ Partial Public Class RootContainer
         For Each _circuit As Primitives.CircuitOM In _circuits
             ' Floating circuits are skipped here, although the single-circuit version does not
             ' check for them.
-            If _circuit.TreeNode.TreeNodeType = TreeNode.EnumTreeNodeType.Circuit AndAlso Not CType(_circuit.TreeNode, element).Floating Then
+            If _circuit.TreeNode.TreeNodeType = TreeNode.EnumTreeNodeType.DB AndAlso Not CType(_circuit.TreeNode, element).Floating Then
                 Dim _group As Primitives.LayoutOM = _circuit.Group
 
                 Dim index As Integer = _group._index_of(_circuit)

@@ -266,7 +266,7 @@ Partial Public Class RootContainer
             DirectCast(_supply, CircuitOM).IsManualMode = True
             ' This branch places the circuit into a numbered way of a plain switchboard. Busbar
             ' trunking sections and systems take the generic path instead.
-            If _supply_selection._index >= 0 AndAlso TypeOf _supply Is SwitchBoardOM AndAlso supplyNode.TreeNodeType = TreeNode.EnumTreeNodeType.Element AndAlso (CType(supplyNode, DistributionBoard)).isSwitchboard AndAlso Not (CType(supplyNode, DistributionBoard)).BusBarTrunkingSection AndAlso Not (CType(supplyNode, DistributionBoard)).BusBarTrunkingSystem Then
+            If _supply_selection._index >= 0 AndAlso TypeOf _supply Is SwitchBoardOM AndAlso supplyNode.TreeNodeType = TreeNode.EnumTreeNodeType.FC AndAlso (CType(supplyNode, DistributionBoard)).isSwitchboard AndAlso Not (CType(supplyNode, DistributionBoard)).BusBarTrunkingSection AndAlso Not (CType(supplyNode, DistributionBoard)).BusBarTrunkingSystem Then
                 ' Auto spares are collected first and removed afterwards, so the Nodes collection
                 ' is not changed while it is being enumerated.
                 Dim spares As New List(Of spare)()

@@ -141,7 +141,7 @@ Partial Public Class RootContainer
 
     Public Sub _reset_symbol(c As CircuitOM)
         Dim node As element = CType(c.TreeNode, element)
-        If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DistributionBoard Then
+        If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
             Dim board As DistributionBoard = CType(node, DistributionBoard)
             ' Used when no branch below matches.
             Dim symbol As String = "distribution_board_h15_"
@@ -196,7 +196,7 @@ Partial Public Class RootContainer
             If board.useIncomerSPD Then
                 board.Tag.Source.IncomerSPDHandler()
             End If
-        ElseIf node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FinalCircuit Then
+        ElseIf node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC Then
             ' Only final circuits have their scale reset; distribution boards keep theirs.
             c.Internal._scale_f = 1
             c.Internal._symbol_update(DefaultSymbols.GetDefaultFinalCircuitSymbolName(node.kind, node.type))
@@ -321,7 +321,7 @@ Partial Public Class RootContainer
                 Dim layout As LayoutOM = TryCast(removed, LayoutOM)
                 ' Regrow applies only to a small three-phase layout on a three-phase parent whose
                 ' node is a kind "0" board that is not a switchboard.
-                If layout IsNot Nothing AndAlso layout.Small3ph AndAlso CType(g, CircuitOM).Phase = Phase.L1L2L3 AndAlso layout.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DistributionBoard Then
+                If layout IsNot Nothing AndAlso layout.Small3ph AndAlso CType(g, CircuitOM).Phase = Phase.L1L2L3 AndAlso layout.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
                     Dim board As DistributionBoard = CType(layout.TreeNode, DistributionBoard)
                     If board.kind = "0" AndAlso Not board.isSwitchboard Then
                         layout.Regrow()

@@ -198,7 +198,7 @@ Partial Public Class SchematicsControl
                             End If
 
                         End If
-                    ElseIf effective_node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.cable Then
+                    ElseIf effective_node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB Then
                         Dim box = CType(selected_node.ExtendedTag.source.Internal._BoxDB, Box)
                         If Not box Is Nothing Then
                             render.PushPenstyle(Color.Fuchsia, True, 30)

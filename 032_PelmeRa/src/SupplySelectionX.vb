@@ -58,7 +58,7 @@ Partial Public Class SupplySelectionX
         Next
         If TypeOf _db Is SwitchBoardOM Then
             Dim t = DirectCast(_db, CircuitOM).TreeNode
-            If t.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DistributionBoard Then
+            If t.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
                 Dim db As DistributionBoard = t
                 If db.isSwitchboard AndAlso Not db.BusBarTrunkingSystem AndAlso Not db.BusBarTrunkingSection Then
                     ' End-of-switchboard entry with index -1. It is added only for a plain
@@ -120,7 +120,7 @@ Partial Public Class SupplySelectionX
                 Dim gom As CircuitOM = TryCast(b, CircuitOM)
                 ' Only non-switchboard boards with kind 0 can be dropped. They stay listed only
                 ' when they have at least one free way for the group's phase count.
-                If gom IsNot Nothing AndAlso gom IsNot Nothing AndAlso gom.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DistributionBoard Then
+                If gom IsNot Nothing AndAlso gom IsNot Nothing AndAlso gom.TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then
                     t = gom.TreeNode
                     If t IsNot Nothing AndAlso t.kind = 0 Then
                         If Not t.isSwitchboard Then

@@ -875,7 +875,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
         Get
             If _treenode IsNot Nothing Then
                 If _
-                _treenode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.switchboard AndAlso
+                _treenode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB AndAlso
                 DirectCast(_treenode, ElectricalOMCommon.db).isSwitchboard Then
                     Return True
                 End If
@@ -1591,7 +1591,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             _check_undo()
 
             _group._handle_cpd(TreeNode, _index._val)
-            If TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.load Then
+            If TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB Then
                 CPDLoadEndHandler()
             End If
         End If
@@ -1604,7 +1604,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
             _check_undo()
 
             _group._handle_rcd(TreeNode, _index._val)
-            If TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.load Then
+            If TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB Then
                 RCDLoadEndHandler()
             End If
         End If
@@ -1806,7 +1806,7 @@ Public Class BasicCircuit(Of TypeGraphic As {VDFTypes.BaseShape, New}, TypeGraph
 
                 _recreate_db_labels()
                 Return
-            ElseIf TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.load Then
+            ElseIf TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB Then
 
                 If TypeOf Graphic Is FloatingLoad Then
                     If CType(TreeNode, element).HideConductor Then

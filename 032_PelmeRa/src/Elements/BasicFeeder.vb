@@ -234,14 +234,14 @@ Namespace Elements
             ' when the tree node is a circuit.
             If _group IsNot Nothing And Me.coord IsNot Nothing Then
                 _group._handle_cpd_from_source(TreeNode)
-                If TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Circuit Then CPDLoadEndHandler()
+                If TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then CPDLoadEndHandler()
             End If
         End Sub
 
         Public Overrides Sub RCDHandler()
             If _group IsNot Nothing And Me.coord IsNot Nothing Then
                 _group._handle_rcd_from_source(TreeNode)
-                If TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Circuit Then RCDLoadEndHandler()
+                If TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then RCDLoadEndHandler()
             End If
         End Sub
 
@@ -252,7 +252,7 @@ Namespace Elements
         Public Overrides Sub GEMCReaderHandler()
             If _group IsNot Nothing And Me.coord IsNot Nothing Then
                 _group._handle_gemcreader_from_source(TreeNode)
-                If TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Circuit Then GEMCreaderLoadEndHandler()
+                If TreeNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then GEMCreaderLoadEndHandler()
             End If
         End Sub
 

@@ -19,7 +19,7 @@ Namespace Groups
         ''' </summary>
         Public Overridable Function _find_real_index_from_node_index_internal_for_shift(index As Integer, parent As Tree.TreeNode, _alternating As Boolean) As UInteger
             Dim kind As UInt32 = 3
-            If (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Supply AndAlso CType(parent, ElectricalOMCommon.supply).type = Electrical.TypeMeasurement.SingleP) OrElse (TypeOf parent Is ElectricalOMCommon.element AndAlso CType(parent, ElectricalOMCommon.element).type = Electrical.TypeMeasurement.SingleP) OrElse (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.SwitchBoard AndAlso CType(parent, ElectricalOMCommon.db)._TransformerInverter) Then
+            If (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Supply AndAlso CType(parent, ElectricalOMCommon.supply).type = Electrical.TypeMeasurement.SingleP) OrElse (TypeOf parent Is ElectricalOMCommon.element AndAlso CType(parent, ElectricalOMCommon.element).type = Electrical.TypeMeasurement.SingleP) OrElse (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB AndAlso CType(parent, ElectricalOMCommon.db)._TransformerInverter) Then
                 kind = 1
             End If
             Dim _kind As UInt32
@@ -88,7 +88,7 @@ Namespace Groups
 
             ' Blocks are one way wide on single-phase supplies and elements, and three ways wide
             ' otherwise.
-            If (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Supply AndAlso CType(parent, ElectricalOMCommon.supply).type = Electrical.TypeMeasurement.SingleP) OrElse (TypeOf parent Is ElectricalOMCommon.element AndAlso (CType(parent, ElectricalOMCommon.element).type = Electrical.TypeMeasurement.SingleP OrElse (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.SwitchBoard AndAlso CType(parent, ElectricalOMCommon.db)._TransformerInverter))) Then
+            If (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Supply AndAlso CType(parent, ElectricalOMCommon.supply).type = Electrical.TypeMeasurement.SingleP) OrElse (TypeOf parent Is ElectricalOMCommon.element AndAlso (CType(parent, ElectricalOMCommon.element).type = Electrical.TypeMeasurement.SingleP OrElse (parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB AndAlso CType(parent, ElectricalOMCommon.db)._TransformerInverter))) Then
                 kind = 1
             End If
 
@@ -180,7 +180,7 @@ Namespace Groups
                     If valid Then
                         ways.Add(New WayInformation(_find_real_index_from_node_index(_node, parent), _single_ph(), ElectricalOMCommon.element._phase_from_color(_spare.Color), Not _three_phase, _spare))
                     End If
-                ElseIf _node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Element Then
+                ElseIf _node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.FC Then
                     Dim _supply As ElectricalOMCommon.element = _node
                     ' A kind "1000" element that is not an SPD also counts as a free way, but only
                     ' when its own phase count matches the one requested.

@@ -522,7 +522,7 @@ Namespace Groups
                     _way_from_value = "" : _way_to_value = ""
                     Dim _way_three_phases_value As String = ""
                     Dim dot_value As String = Nothing
-                    If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.typeSwitchboardChildFootprint AndAlso node.TypeElement.ThreePhaseSetting = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.SinglePhaseInAllThree Then
+                    If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC AndAlso node.TypeElement.ThreePhaseSetting = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.SinglePhaseInAllThree Then
                         ' Only the phases listed in phaseForSwitchBoard contribute; a missing
                         ' phase stays "". E.g. L1 and L3 with labels "1.4" and "1.6" give "1.4,6".
                         If node.phaseForSwitchBoard.Contains("L1") Then
@@ -601,7 +601,7 @@ Namespace Groups
                 Return If(db_style, DirectCast(circuit.TreeNode, element).next_way, Math.Ceiling((pos_info._index + 1) / phase_type))
             ElseIf TypeOf (circuit) Is SwitchBoardOM Then
                 Dim sb_parent As SwitchBoardOM = DirectCast(circuit, SwitchBoardOM)
-                If sb_parent.AutoSpareNode IsNot Nothing AndAlso sb_parent.AutoSpareNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.typeSpare Then
+                If sb_parent.AutoSpareNode IsNot Nothing AndAlso sb_parent.AutoSpareNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Spare Then
                     Return DirectCast(sb_parent.AutoSpareNode, ElectricalOMCommon.spare).next_way
                 End If
                 ' A switchboard not found here falls back to supply index 0, so it gets way

@@ -45,7 +45,7 @@ Namespace Primitives
         Public Function HasAvailablePosition(_group As GroupOM, _supply As ComparableBaseOM) As Boolean
             Dim _board = TryCast(_supply, GroupOM)
             If _board Is Nothing OrElse _board.TreeNode Is Nothing OrElse
-               _board.TreeNode.TreeNodeType <> ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DistributionBoard Then Return True
+               _board.TreeNode.TreeNodeType <> ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.DB Then Return True
             Dim _db As ElectricalOMCommon.db = _board.TreeNode
             If _db.kind <> "0" OrElse _db.isSwitchboard Then Return True
             Return _board._indexes_available(Not _group._single_ph()).Length > 0

@@ -838,7 +838,7 @@ Namespace VDFTypes
                         End If
 
                     Next
-                ElseIf CType(_ms, CircuitOM).TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element_data Then 'others than three phase feeders were added with full three width and should be trimmed
+                ElseIf CType(_ms, CircuitOM).TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.FC Then 'others than three phase feeders were added with full three width and should be trimmed
                     Dim _db As DistributionBoard = CType(CType(_ms, CircuitOM).TreeNode, DistributionBoard)
                     If _db.kind < 100 AndAlso Not _db.isSwitchboard Then
                         For j = 0 To _number_ways - 1

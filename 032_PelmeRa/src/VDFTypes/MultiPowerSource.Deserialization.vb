@@ -466,7 +466,7 @@ Namespace VDFTypes
                             End If
 
                             If Not _db.BusBarTrunkingSection AndAlso Not _db.BusBarTrunkingSystem Then
-                                If _sb.TreeNode.TreeNodeType <> TreeNode.EnumTreeNodeType.element OrElse Not DirectCast(_sb.TreeNode, element).HideConductor Then
+                                If _sb.TreeNode.TreeNodeType <> TreeNode.EnumTreeNodeType.FC OrElse Not DirectCast(_sb.TreeNode, element).HideConductor Then
                                     If CInt(_db.kind) < 100 AndAlso Not _db.IsSplitBoardForEXCEL_Reports Then
 
                                         Dim _showWay = True

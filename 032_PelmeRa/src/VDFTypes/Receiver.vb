@@ -1261,7 +1261,7 @@ Namespace VDFTypes
                     End If
                 End If
                 If Not _db.BusBarTrunkingSection AndAlso Not _db.BusBarTrunkingSystem Then
-                    If TypeOf [ref].TreeNode IsNot ElectricalOMCommon.Tree.TreeNode OrElse CType([ref].TreeNode, ElectricalOMCommon.Tree.TreeNode).TreeNodeType <> ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.siemensapproval OrElse (CType([ref].TreeNode, ElectricalOMCommon.Tree.TreeNode).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.siemensapproval AndAlso Not CType([ref].TreeNode, ElectricalOMCommon.element).HideConductor) Then
+                    If TypeOf [ref].TreeNode IsNot ElectricalOMCommon.Tree.TreeNode OrElse CType([ref].TreeNode, ElectricalOMCommon.Tree.TreeNode).TreeNodeType <> ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC OrElse (CType([ref].TreeNode, ElectricalOMCommon.Tree.TreeNode).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.FC AndAlso Not CType([ref].TreeNode, ElectricalOMCommon.element).HideConductor) Then
                         If _db.kind < 100 AndAlso Not _db.IsSplitBoardForEXCEL_Reports Then
                             Dim _add_way As Boolean = True 'if the feeder has no hidden ways
                             If TypeOf CType(_db, ElectricalOMCommon.Tree.TreeNode).Tag.Internal Is CustomFeeder Then
