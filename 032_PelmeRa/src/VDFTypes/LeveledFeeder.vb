@@ -757,11 +757,11 @@ Public Class LeveledFeeder
     ''' caller's variable too. lindex passes through unchanged.
     ''' </summary>
     Public Overrides Sub _installation_at(ByRef _l As LinearArrangement, device As Device, index As UShort, lindex As UShort, _external As Boolean, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._installation_at(_l, device, foo, lindex, _external, side) Else MyBase._installation_at(_l, device, index, lindex, _external, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._installation_at(_l, device, _local_index, lindex, _external, side) Else MyBase._installation_at(_l, device, index, lindex, _external, side)
         End If
 
     End Sub
@@ -771,10 +771,10 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _installation(ByRef _l As LinearArrangement, device As Device, index As UShort, _external As Boolean, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._installation(_l, device, foo, _external, side) Else MyBase._installation(_l, device, index, _external, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._installation(_l, device, _local_index, _external, side) Else MyBase._installation(_l, device, index, _external, side)
         End If
 
 
@@ -786,38 +786,38 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub install_device_internal(_l As LinearArrangement, device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_device_internal(_l, device, foo, side) Else MyBase.install_device_internal(_l, device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_device_internal(_l, device, _local_index, side) Else MyBase.install_device_internal(_l, device, index, side)
         End If
     End Sub
 
     Public Overrides Sub install_device(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_device(device, foo, side) Else MyBase.install_device(device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_device(device, _local_index, side) Else MyBase.install_device(device, index, side)
         End If
     End Sub
 
 
     Public Overrides Sub install_device_at_internal(_l As LinearArrangement, device As Device, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_device_at_internal(_l, device, foo, lindex, side) Else MyBase.install_device_at_internal(_l, device, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_device_at_internal(_l, device, _local_index, lindex, side) Else MyBase.install_device_at_internal(_l, device, index, lindex, side)
         End If
     End Sub
 
 
     Public Overrides Sub install_device_at(device As Device, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_device_at(device, foo, lindex, side) Else MyBase.install_device_at(device, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_device_at(device, _local_index, lindex, side) Else MyBase.install_device_at(device, index, lindex, side)
         End If
     End Sub
 
@@ -827,35 +827,35 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub install_external_device_at_internal(_l As LinearArrangement, device As Device, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_external_device_at_internal(_l, device, foo, lindex, side) Else MyBase.install_external_device_at_internal(_l, device, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_external_device_at_internal(_l, device, _local_index, lindex, side) Else MyBase.install_external_device_at_internal(_l, device, index, lindex, side)
         End If
     End Sub
 
     Public Overrides Sub install_external_device_internal(_l As LinearArrangement, device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_external_device_internal(_l, device, foo, side) Else MyBase.install_external_device_internal(_l, device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_external_device_internal(_l, device, _local_index, side) Else MyBase.install_external_device_internal(_l, device, index, side)
         End If
     End Sub
     Public Overrides Sub install_external_device(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_external_device(device, foo, side) Else MyBase.install_external_device(device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_external_device(device, _local_index, side) Else MyBase.install_external_device(device, index, side)
         End If
     End Sub
 
 
     Public Overrides Sub install_external_device_at(device As Device, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_external_device_at(device, foo, lindex, side) Else MyBase.install_external_device_at(device, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_external_device_at(device, _local_index, lindex, side) Else MyBase.install_external_device_at(device, index, lindex, side)
         End If
     End Sub
 
@@ -866,35 +866,35 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub install_external_device_no_padding_internal(_l As LinearArrangement, device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_external_device_no_padding_internal(_l, device, foo, side) Else MyBase.install_external_device_no_padding_internal(_l, device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_external_device_no_padding_internal(_l, device, _local_index, side) Else MyBase.install_external_device_no_padding_internal(_l, device, index, side)
         End If
     End Sub
     Public Overrides Sub install_external_device_no_padding(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_external_device_no_padding(device, foo, side) Else MyBase.install_external_device_no_padding(device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_external_device_no_padding(device, _local_index, side) Else MyBase.install_external_device_no_padding(device, index, side)
         End If
     End Sub
 
     Public Overrides Sub install_external_device_at_no_padding_internal(_l As LinearArrangement, device As Device, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_external_device_at_no_padding_internal(_l, device, foo, lindex, side) Else MyBase.install_external_device_at_no_padding_internal(_l, device, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_external_device_at_no_padding_internal(_l, device, _local_index, lindex, side) Else MyBase.install_external_device_at_no_padding_internal(_l, device, index, lindex, side)
         End If
     End Sub
     Public Overrides Sub install_external_device_at_no_padding(device As Device, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_external_device_at_no_padding(device, foo, lindex, side) Else MyBase.install_external_device_at_no_padding(device, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_external_device_at_no_padding(device, _local_index, lindex, side) Else MyBase.install_external_device_at_no_padding(device, index, lindex, side)
         End If
     End Sub
 
@@ -904,43 +904,43 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub remove_device_at_internal(_l As LinearArrangement, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.remove_device_at_internal(_l, foo, lindex, side) Else MyBase.remove_device_at_internal(_l, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.remove_device_at_internal(_l, _local_index, lindex, side) Else MyBase.remove_device_at_internal(_l, index, lindex, side)
         End If
     End Sub
     Public Overrides Sub remove_device_at(index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.remove_device_at(foo, lindex, side) Else MyBase.remove_device_at(index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.remove_device_at(_local_index, lindex, side) Else MyBase.remove_device_at(index, lindex, side)
         End If
     End Sub
 
     Public Overrides Sub remove_external_device_at(index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.remove_external_device_at(foo, lindex, side) Else MyBase.remove_external_device_at(index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.remove_external_device_at(_local_index, lindex, side) Else MyBase.remove_external_device_at(index, lindex, side)
         End If
     End Sub
     ''' <summary>
     ''' _module is the way index and is translated. _lindex passes through unchanged.
     ''' </summary>
     Public Overrides Sub _change_device_label_orientation_at(_module As UInt32, _lindex As UInt32, Optional _side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(_module, Nothing, foo)
-            If _level IsNot Nothing Then _level._change_device_label_orientation_at(foo, _lindex, _side) Else MyBase._change_device_label_orientation_at(_module, _lindex, _side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(_module, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._change_device_label_orientation_at(_local_index, _lindex, _side) Else MyBase._change_device_label_orientation_at(_module, _lindex, _side)
         End If
     End Sub
     Public Overrides Sub _change_external_device_label_orientation_at(_module As UInt32, _lindex As UInt32, Optional _side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(_module, Nothing, foo)
-            If _level IsNot Nothing Then _level._change_external_device_label_orientation_at(foo, _lindex, _side) Else MyBase._change_external_device_label_orientation_at(_module, _lindex, _side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(_module, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._change_external_device_label_orientation_at(_local_index, _lindex, _side) Else MyBase._change_external_device_label_orientation_at(_module, _lindex, _side)
         End If
     End Sub
 
@@ -948,17 +948,17 @@ Public Class LeveledFeeder
     ''' Here _l is the way index that gets translated, and _u passes through unchanged.
     ''' </summary>
     Public Overrides Function _get_device_label_at(_l As UInt32, _u As UInt32, Optional _side As FeederSide = FeederSide.One) As LabelProperties
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(_l, Nothing, foo)
-            If _level IsNot Nothing Then Return _level._get_device_label_at(foo, _u, _side) Else Return MyBase._get_device_label_at(_l, _u, _side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(_l, Nothing, _local_index)
+            If _level IsNot Nothing Then Return _level._get_device_label_at(_local_index, _u, _side) Else Return MyBase._get_device_label_at(_l, _u, _side)
         End If
     End Function
     Public Overrides Function _get_external_device_label_at(_l As UInt32, _u As UInt32, Optional _side As FeederSide = FeederSide.One) As LabelProperties
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(_l, Nothing, foo)
-            If _level IsNot Nothing Then Return _level._get_external_device_label_at(foo, _u, _side) Else Return MyBase._get_external_device_label_at(_l, _u, _side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(_l, Nothing, _local_index)
+            If _level IsNot Nothing Then Return _level._get_external_device_label_at(_local_index, _u, _side) Else Return MyBase._get_external_device_label_at(_l, _u, _side)
         End If
     End Function
     ''' <summary>
@@ -966,10 +966,10 @@ Public Class LeveledFeeder
     ''' not grouped.
     ''' </summary>
     Public Overrides Function _position_cpd(index As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then Return _level._position_cpd(foo, side) Else Return MyBase._position_cpd(index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then Return _level._position_cpd(_local_index, side) Else Return MyBase._position_cpd(index, side)
         End If
     End Function
 
@@ -977,10 +977,10 @@ Public Class LeveledFeeder
     ''' Same as _position_cpd, for the rcd.
     ''' </summary>
     Public Overrides Function _position_rcd(index As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then Return _level._position_rcd(foo, side) Else Return MyBase._position_rcd(index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then Return _level._position_rcd(_local_index, side) Else Return MyBase._position_rcd(index, side)
         End If
     End Function
 
@@ -989,10 +989,10 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub install_cpd(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_cpd(device, foo, side) Else MyBase.install_cpd(device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_cpd(device, _local_index, side) Else MyBase.install_cpd(device, index, side)
         End If
     End Sub
 
@@ -1001,10 +1001,10 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub install_rcd(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_rcd(device, foo, side) Else MyBase.install_rcd(device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_rcd(device, _local_index, side) Else MyBase.install_rcd(device, index, side)
         End If
     End Sub
     ''' <summary>
@@ -1013,20 +1013,20 @@ Public Class LeveledFeeder
     ''' unchanged.
     ''' </summary>
     Public Overrides Sub _existing_cpd_position(index As UShort, ByRef lindex As Object, Optional side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._existing_cpd_position(foo, lindex, side) Else MyBase._existing_cpd_position(index, lindex, side, _label_properties)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._existing_cpd_position(_local_index, lindex, side) Else MyBase._existing_cpd_position(index, lindex, side, _label_properties)
         End If
     End Sub
     ''' <summary>
     ''' Same contract as _existing_cpd_position, for the rcd.
     ''' </summary>
     Public Overrides Sub _existing_rcd_position(index As UShort, ByRef lindex As Object, Optional side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._existing_rcd_position(foo, lindex, side) Else MyBase._existing_rcd_position(index, lindex, side, _label_properties)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._existing_rcd_position(_local_index, lindex, side) Else MyBase._existing_rcd_position(index, lindex, side, _label_properties)
         End If
     End Sub
     ''' <summary>
@@ -1034,27 +1034,27 @@ Public Class LeveledFeeder
     ''' path and the base path.
     ''' </summary>
     Public Overrides Sub _remove_cpd(index As UShort, ByRef lindex As Object, Optional side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_cpd(foo, lindex, side, _label_properties) Else MyBase._remove_cpd(index, lindex, side, _label_properties)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_cpd(_local_index, lindex, side, _label_properties) Else MyBase._remove_cpd(index, lindex, side, _label_properties)
         End If
     End Sub
     Public Overrides Sub _remove_rcd(index As UShort, ByRef lindex As Object, Optional side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_rcd(foo, lindex, side, _label_properties) Else MyBase._remove_rcd(index, lindex, side, _label_properties)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_rcd(_local_index, lindex, side, _label_properties) Else MyBase._remove_rcd(index, lindex, side, _label_properties)
         End If
     End Sub
     ''' <summary>
     ''' Same contract as _remove_cpd.
     ''' </summary>
     Public Overrides Sub _remove_gemcreader(index As UShort, ByRef lindex As Object, Optional side As FeederSide = FeederSide.One, Optional ByRef _label_properties As LabelProperties = Nothing)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_gemcreader(foo, lindex, side, _label_properties) Else MyBase._remove_gemcreader(index, lindex, side, _label_properties)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_gemcreader(_local_index, lindex, side, _label_properties) Else MyBase._remove_gemcreader(index, lindex, side, _label_properties)
         End If
     End Sub
     ''' <summary>
@@ -1062,74 +1062,74 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _install_device_internal(_l As LinearArrangement, device As Device, index As UShort)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_device_internal(_l, device, foo) Else MyBase._install_device_internal(_l, device, index)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_device_internal(_l, device, _local_index) Else MyBase._install_device_internal(_l, device, index)
         End If
     End Sub
     Public Overrides Sub _install_device_internal_q(_l As LinearArrangement, device As Device, index As UShort)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_device_internal_q(_l, device, foo) Else MyBase._install_device_internal_q(_l, device, index)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_device_internal_q(_l, device, _local_index) Else MyBase._install_device_internal_q(_l, device, index)
         End If
     End Sub
     Public Overrides Sub _install_device_at_internal(_l As LinearArrangement, device As Device, index As UShort, lindex As UShort)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_device_at_internal(_l, device, foo, lindex) Else MyBase._install_device_at_internal(_l, device, index, lindex)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_device_at_internal(_l, device, _local_index, lindex) Else MyBase._install_device_at_internal(_l, device, index, lindex)
         End If
     End Sub
 
     Public Overrides Sub _install_device(_l As LinearArrangement, device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_device(_l, device, foo, side) Else MyBase._install_device(_l, device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_device(_l, device, _local_index, side) Else MyBase._install_device(_l, device, index, side)
         End If
     End Sub
     Public Overrides Sub _install_device_q(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_device_q(device, foo, side) Else MyBase._install_device_q(device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_device_q(device, _local_index, side) Else MyBase._install_device_q(device, index, side)
         End If
     End Sub
     Public Overrides Sub _install_external_device_q(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_external_device_q(device, foo, side) Else MyBase._install_external_device_q(device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_external_device_q(device, _local_index, side) Else MyBase._install_external_device_q(device, index, side)
         End If
     End Sub
     Public Overrides Sub _install_device_q(_l As LinearArrangement, device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_device_q(_l, device, foo, side) Else MyBase._install_device_q(_l, device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_device_q(_l, device, _local_index, side) Else MyBase._install_device_q(_l, device, index, side)
         End If
     End Sub
     Public Overrides Sub _install_device_at(_l As LinearArrangement, device As Device, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_device_at(_l, device, foo, lindex, side) Else MyBase._install_device_at(_l, device, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_device_at(_l, device, _local_index, lindex, side) Else MyBase._install_device_at(_l, device, index, lindex, side)
         End If
     End Sub
     Public Overrides Sub _remove_device_at(_l As LinearArrangement, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_device_at(_l, foo, lindex, side) Else MyBase._remove_device_at(_l, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_device_at(_l, _local_index, lindex, side) Else MyBase._remove_device_at(_l, index, lindex, side)
         End If
     End Sub
 
@@ -1137,58 +1137,58 @@ Public Class LeveledFeeder
     ''' Takes a Device at a UInteger index. The local index is narrowed when passed, as elsewhere.
     ''' </summary>
     Public Overrides Sub _install_conductor_extension(_extension As Device, index As UInteger, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_conductor_extension(_extension, foo, side) Else MyBase._install_conductor_extension(_extension, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_conductor_extension(_extension, _local_index, side) Else MyBase._install_conductor_extension(_extension, index, side)
         End If
     End Sub
 
 
     Public Overrides Sub _install_device(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_device(device, foo, side) Else MyBase._install_device(device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_device(device, _local_index, side) Else MyBase._install_device(device, index, side)
         End If
     End Sub
 
     Public Overrides Sub _install_device_at(device As Device, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_device_at(device, foo, lindex, side) Else MyBase._install_device_at(device, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_device_at(device, _local_index, lindex, side) Else MyBase._install_device_at(device, index, lindex, side)
         End If
     End Sub
 
     Public Overrides Sub _install_external_device(device As Device, index As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_external_device(device, foo, side) Else MyBase._install_external_device(device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_external_device(device, _local_index, side) Else MyBase._install_external_device(device, index, side)
         End If
     End Sub
 
     Public Overrides Sub _install_external_device_at(device As Device, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_external_device_at(device, foo, lindex, side) Else MyBase._install_external_device_at(device, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_external_device_at(device, _local_index, lindex, side) Else MyBase._install_external_device_at(device, index, lindex, side)
         End If
     End Sub
 
     Public Overrides Sub _remove_device_at(index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_device_at(foo, lindex, side) Else MyBase._remove_device_at(index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_device_at(_local_index, lindex, side) Else MyBase._remove_device_at(index, lindex, side)
         End If
     End Sub
     Public Overrides Sub _remove_external_device_at(index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_external_device_at(foo, lindex, side) Else MyBase._remove_external_device_at(index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_external_device_at(_local_index, lindex, side) Else MyBase._remove_external_device_at(index, lindex, side)
         End If
     End Sub
     ''' <summary>
@@ -1196,21 +1196,21 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _install_spare(index As UInteger, _label As String, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._install_spare(foo, _label, side) Else MyBase._install_spare(index, _label, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._install_spare(_local_index, _label, side) Else MyBase._install_spare(index, _label, side)
         End If
     End Sub
     ''' <summary>
     ''' Returns False when the feeder is not grouped.
     ''' </summary>
     Public Overrides Function _check_spare_exists(index As UInteger, Optional side As FeederSide = FeederSide.One) As Boolean
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
             If _level IsNot Nothing Then
-                Return _level._check_spare_exists(foo, side)
+                Return _level._check_spare_exists(_local_index, side)
             Else
                 Return MyBase._check_spare_exists(index, side)
             End If
@@ -1218,26 +1218,26 @@ Public Class LeveledFeeder
     End Function
     Public Overrides Sub _remove_spare(index As UInteger, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_spare(foo, side) Else MyBase._remove_spare(index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_spare(_local_index, side) Else MyBase._remove_spare(index, side)
         End If
     End Sub
     Public Overrides Sub _remove_spare_internal(_container As LinearArrangement, index As UInteger, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_spare_internal(_container, foo, side) Else MyBase._remove_spare_internal(_container, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_spare_internal(_container, _local_index, side) Else MyBase._remove_spare_internal(_container, index, side)
         End If
     End Sub
 
     Public Overrides Sub _remove_bridge(index As UShort, Optional side As FeederSide = FeederSide.One)
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_bridge(foo, side) Else MyBase._remove_bridge(index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_bridge(_local_index, side) Else MyBase._remove_bridge(index, side)
         End If
     End Sub
     ''' <summary>
@@ -1245,10 +1245,10 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _remove_all_devices_keep_collapsed(index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_all_devices_keep_collapsed(foo, side) Else MyBase._remove_all_devices_keep_collapsed(index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_all_devices_keep_collapsed(_local_index, side) Else MyBase._remove_all_devices_keep_collapsed(index, side)
         End If
     End Sub
 
@@ -1257,28 +1257,28 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _remove_all_devices_internal(index As UShort, _remove_base As Boolean, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_all_devices_internal(foo, _remove_base, side) Else MyBase._remove_all_devices_internal(index, _remove_base, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_all_devices_internal(_local_index, _remove_base, side) Else MyBase._remove_all_devices_internal(index, _remove_base, side)
         End If
 
     End Sub
 
     Public Overrides Sub _remove_all_devices(index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_all_devices(foo, side) Else MyBase._remove_all_devices(index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_all_devices(_local_index, side) Else MyBase._remove_all_devices(index, side)
         End If
     End Sub
     Public Overrides Sub _remove_all_internal_devices(index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_all_internal_devices(foo, side) Else MyBase._remove_all_internal_devices(index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_all_internal_devices(_local_index, side) Else MyBase._remove_all_internal_devices(index, side)
         End If
     End Sub
     ''' <summary>
@@ -1286,36 +1286,36 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub install_conductor_extension(device As BaseShape, index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_conductor_extension(device, foo, side) Else MyBase.install_conductor_extension(device, index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_conductor_extension(device, _local_index, side) Else MyBase.install_conductor_extension(device, index, side)
         End If
     End Sub
 
 
     Public Overrides Sub install_conductor_extension_at(device As BaseShape, index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.install_conductor_extension_at(device, foo, lindex, side) Else MyBase.install_conductor_extension_at(device, index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.install_conductor_extension_at(device, _local_index, lindex, side) Else MyBase.install_conductor_extension_at(device, index, lindex, side)
         End If
     End Sub
     Public Overrides Sub remove_conductor_extension_at(index As UShort, lindex As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level.remove_conductor_extension_at(foo, lindex, side) Else MyBase.remove_conductor_extension_at(index, lindex, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level.remove_conductor_extension_at(_local_index, lindex, side) Else MyBase.remove_conductor_extension_at(index, lindex, side)
         End If
     End Sub
     Public Overrides Sub _remove_conductor_extensions(index As UShort, Optional side As FeederSide = FeederSide.One)
 
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
-            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._remove_conductor_extensions(foo, side) Else MyBase._remove_conductor_extensions(index, side)
+            Dim _level As LowerLeveledFeeder = DirectCast(ref.Group, LeveledOM)._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._remove_conductor_extensions(_local_index, side) Else MyBase._remove_conductor_extensions(index, side)
         End If
     End Sub
 
@@ -1326,14 +1326,14 @@ Public Class LeveledFeeder
     Public Overrides Sub _page(db As ElectricalOMCommon.element, index As UShort, incomer As Conductor, description As String, Optional side As FeederSide = FeederSide.One)
 
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(index, Nothing, foo)
+            _level = l._determine_level_and_local_index(index, Nothing, _local_index)
 
 
-            If _level IsNot Nothing Then _level._page(db, foo, incomer, description, side) Else MyBase._page(db, index, incomer, description, side)
+            If _level IsNot Nothing Then _level._page(db, _local_index, incomer, description, side) Else MyBase._page(db, index, incomer, description, side)
 
         End If
     End Sub
@@ -1344,15 +1344,15 @@ Public Class LeveledFeeder
     Public Overrides Function _restore(index As UShort, Optional side As FeederSide = FeederSide.One) As Boolean
 
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(index, Nothing, foo)
+            _level = l._determine_level_and_local_index(index, Nothing, _local_index)
 
 
             If _level IsNot Nothing Then
-                Return _level._restore(foo, side)
+                Return _level._restore(_local_index, side)
             Else
                 Return MyBase._restore(index, side)
             End If
@@ -1366,13 +1366,13 @@ Public Class LeveledFeeder
     Public Overrides Function _restore_external_devices(index As UShort, Optional side As FeederSide = FeederSide.One) As Boolean
 
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(index, Nothing, foo)
+            _level = l._determine_level_and_local_index(index, Nothing, _local_index)
             If _level IsNot Nothing Then
-                Return _level._restore_external_devices(foo, side)
+                Return _level._restore_external_devices(_local_index, side)
             Else
                 Return MyBase._restore_external_devices(index, side)
             End If
@@ -1386,14 +1386,14 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Function _expand_if_necessary(_index As UInteger, Optional side As FeederSide = FeederSide.One) As Boolean
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(_index, Nothing, foo)
+            _level = l._determine_level_and_local_index(_index, Nothing, _local_index)
 
             If _level IsNot Nothing Then
-                Return _level._expand_if_necessary(foo, side)
+                Return _level._expand_if_necessary(_local_index, side)
             Else
                 Return MyBase._expand_if_necessary(_index, side)
             End If
@@ -1402,13 +1402,13 @@ Public Class LeveledFeeder
 
     Public Overrides Sub _collapse_if_necessary(_index As UInteger, Optional side As FeederSide = FeederSide.One)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(_index, Nothing, foo)
+            _level = l._determine_level_and_local_index(_index, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._collapse_if_necessary(foo, side) Else MyBase._collapse_if_necessary(_index, side)
+            If _level IsNot Nothing Then _level._collapse_if_necessary(_local_index, side) Else MyBase._collapse_if_necessary(_index, side)
         End If
     End Sub
 
@@ -1418,17 +1418,17 @@ Public Class LeveledFeeder
     Public Overrides Sub _move_devices(_from_index As UInteger, _to_index As UInteger, Optional side As FeederSide = FeederSide.One)
         Dim l As LeveledOM
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
         Dim bar As Integer
 
         If ref?.Group IsNot Nothing Then
             l = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(_from_index, Nothing, foo)
+            _level = l._determine_level_and_local_index(_from_index, Nothing, _local_index)
             If _level IsNot Nothing Then
                 ' Only the local index written into bar is used. The level returned for _to_index
                 ' is not kept.
                 l._determine_level_and_local_index(_to_index, Nothing, bar)
-                _level._move_devices(foo, bar, side)
+                _level._move_devices(_local_index, bar, side)
             Else
                 MyBase._move_devices(_from_index, _to_index, side)
             End If
@@ -1444,13 +1444,13 @@ Public Class LeveledFeeder
     Public Overrides Sub _reset_connections(_r As Relative, _d As Cumulative, index As UInteger, _ways As Collection, _devices As LayoutDependentArrangement, _external_devices As LayoutDependentArrangement, Optional suppress As Boolean = False)
 
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(index, Nothing, foo)
+            _level = l._determine_level_and_local_index(index, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._reset_connections(_r, _d, foo, _ways, _devices, _external_devices, suppress) Else MyBase._reset_connections(_r, _d, index, _ways, _devices, _external_devices, suppress)
+            If _level IsNot Nothing Then _level._reset_connections(_r, _d, _local_index, _ways, _devices, _external_devices, suppress) Else MyBase._reset_connections(_r, _d, index, _ways, _devices, _external_devices, suppress)
         End If
     End Sub
 
@@ -1460,13 +1460,13 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _reset_connections(index As UInteger, Optional side As FeederSide = FeederSide.One)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(index, Nothing, foo)
+            _level = l._determine_level_and_local_index(index, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._reset_connections(foo, side) Else MyBase._reset_connections(index, side)
+            If _level IsNot Nothing Then _level._reset_connections(_local_index, side) Else MyBase._reset_connections(index, side)
         End If
     End Sub
 
@@ -1475,13 +1475,13 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _reset_connections_suppress_event(index As UInteger, Optional side As FeederSide = FeederSide.One)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(index, Nothing, foo)
+            _level = l._determine_level_and_local_index(index, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._reset_connections_suppress_event(foo, side) Else MyBase._reset_connections_suppress_event(index, side)
+            If _level IsNot Nothing Then _level._reset_connections_suppress_event(_local_index, side) Else MyBase._reset_connections_suppress_event(index, side)
         End If
     End Sub
 
@@ -1490,14 +1490,14 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _reset_connections_external_devices(index As UInteger, Optional side As FeederSide = FeederSide.One)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
 
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(index, Nothing, foo)
+            _level = l._determine_level_and_local_index(index, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._reset_connections_external_devices(foo, side) Else MyBase._reset_connections_external_devices(index, side)
+            If _level IsNot Nothing Then _level._reset_connections_external_devices(_local_index, side) Else MyBase._reset_connections_external_devices(index, side)
 
         End If
     End Sub
@@ -1506,11 +1506,11 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _reset_conductor_extensions(index As UInteger, Optional side As FeederSide = FeederSide.One)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(index, Nothing, foo)
-            If _level IsNot Nothing Then _level._reset_conductor_extensions(foo, side) Else MyBase._reset_conductor_extensions(index, side)
+            _level = l._determine_level_and_local_index(index, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._reset_conductor_extensions(_local_index, side) Else MyBase._reset_conductor_extensions(index, side)
         End If
     End Sub
 
@@ -1521,12 +1521,12 @@ Public Class LeveledFeeder
     Public Overrides Sub _extension_connection(midx As UShort, gp As gPoint, Optional side As FeederSide = FeederSide.One)
 
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(midx, Nothing, foo)
+            _level = l._determine_level_and_local_index(midx, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._extension_connection(foo, gp, side) Else MyBase._extension_connection(midx, gp, side)
+            If _level IsNot Nothing Then _level._extension_connection(_local_index, gp, side) Else MyBase._extension_connection(midx, gp, side)
 
         End If
     End Sub
@@ -1536,12 +1536,12 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _external_device_connection(midx As UShort, gp As gPoint, Optional side As FeederSide = FeederSide.One)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(midx, Nothing, foo)
+            _level = l._determine_level_and_local_index(midx, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._external_device_connection(foo, gp, side) Else MyBase._external_device_connection(midx, gp, side)
+            If _level IsNot Nothing Then _level._external_device_connection(_local_index, gp, side) Else MyBase._external_device_connection(midx, gp, side)
         End If
     End Sub
 
@@ -1552,13 +1552,13 @@ Public Class LeveledFeeder
     Public Overrides Sub _external_device_connection(midx As UShort, Optional side As FeederSide = FeederSide.One)
 
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(midx, Nothing, foo)
+            _level = l._determine_level_and_local_index(midx, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._external_device_connection(foo, side) Else MyBase._external_device_connection(midx, side)
+            If _level IsNot Nothing Then _level._external_device_connection(_local_index, side) Else MyBase._external_device_connection(midx, side)
 
         End If
     End Sub
@@ -1570,10 +1570,10 @@ Public Class LeveledFeeder
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
             Dim _level As LowerLeveledFeeder
-            Dim foo As Integer
-            _level = l._determine_level_and_local_index(inx, Nothing, foo)
+            Dim _local_index As Integer
+            _level = l._determine_level_and_local_index(inx, Nothing, _local_index)
 
-            If _level IsNot Nothing Then Return _level.getDevicesOfWay(foo, isSpare) Else Return MyBase.getDevicesOfWay(inx, isSpare)
+            If _level IsNot Nothing Then Return _level.getDevicesOfWay(_local_index, isSpare) Else Return MyBase.getDevicesOfWay(inx, isSpare)
         End If
     End Function
     ''' <summary>
@@ -1583,11 +1583,11 @@ Public Class LeveledFeeder
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
             Dim _level As LowerLeveledFeeder
-            Dim foo As Integer
-            _level = l._determine_level_and_local_index(inx, Nothing, foo)
+            Dim _local_index As Integer
+            _level = l._determine_level_and_local_index(inx, Nothing, _local_index)
 
             If _level IsNot Nothing Then
-                Return _level.getPlaceHolderOfWay(foo, isSpare)
+                Return _level.getPlaceHolderOfWay(_local_index, isSpare)
             Else
                 Return MyBase.getPlaceHolderOfWay(inx, isSpare)
             End If
@@ -1598,13 +1598,13 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _reposition_conductor_extensions(_index As UInt16, side As FeederSide)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(_index, Nothing, foo)
+            _level = l._determine_level_and_local_index(_index, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._reposition_conductor_extensions(foo, side) Else MyBase._reposition_conductor_extensions(_index, side)
+            If _level IsNot Nothing Then _level._reposition_conductor_extensions(_local_index, side) Else MyBase._reposition_conductor_extensions(_index, side)
 
         End If
     End Sub
@@ -1613,11 +1613,11 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _layout_dependents_devices(idx As UInteger, Optional side As FeederSide = FeederSide.One)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(idx, Nothing, foo)
-            If _level IsNot Nothing Then _level._layout_dependents_devices(foo, side) Else MyBase._layout_dependents_devices(idx, side)
+            _level = l._determine_level_and_local_index(idx, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._layout_dependents_devices(_local_index, side) Else MyBase._layout_dependents_devices(idx, side)
         End If
     End Sub
 
@@ -1626,11 +1626,11 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _layout_dependents_conductor_extensions(idx As UInt16, Optional side As FeederSide = FeederSide.One)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(idx, Nothing, foo)
-            If _level IsNot Nothing Then _level._layout_dependents_conductor_extensions(foo, side) Else MyBase._layout_dependents_conductor_extensions(idx, side)
+            _level = l._determine_level_and_local_index(idx, Nothing, _local_index)
+            If _level IsNot Nothing Then _level._layout_dependents_conductor_extensions(_local_index, side) Else MyBase._layout_dependents_conductor_extensions(idx, side)
         End If
     End Sub
 
@@ -1642,17 +1642,17 @@ Public Class LeveledFeeder
     Public Overrides ReadOnly Property AltDevices(index As UInteger, _indexes_normalized As Boolean) As LayoutDependentArrangement
         Get
             Dim _level As LowerLeveledFeeder
-            Dim foo As Integer
+            Dim _local_index As Integer
             If _indexes_normalized = True Then
                 Return MyBase.AltDevices(index, _indexes_normalized)
             Else
                 If ref?.Group IsNot Nothing Then
                     Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-                    _level = l._determine_level_and_local_index(index, Nothing, foo)
+                    _level = l._determine_level_and_local_index(index, Nothing, _local_index)
                     If _level IsNot Nothing Then
-                        ' Passes True so the level treats foo as local and does not route it
+                        ' Passes True so the level treats _local_index as local and does not route it
                         ' again.
-                        Return _level.AltDevices(foo, True)
+                        Return _level.AltDevices(_local_index, True)
                     Else
                         Return MyBase.AltDevices(index, _indexes_normalized)
                     End If
@@ -1671,15 +1671,15 @@ Public Class LeveledFeeder
     Public Overrides ReadOnly Property AltExternalDevices(index As UInteger, _indexes_normalized As Boolean) As LayoutDependentArrangement
         Get
             Dim _level As LowerLeveledFeeder
-            Dim foo As Integer
+            Dim _local_index As Integer
             If _indexes_normalized = True Then
                 Return MyBase.AltExternalDevices(index, _indexes_normalized)
             Else
                 If ref?.Group IsNot Nothing Then
                     Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-                    _level = l._determine_level_and_local_index(index, Nothing, foo)
+                    _level = l._determine_level_and_local_index(index, Nothing, _local_index)
                     If _level IsNot Nothing Then
-                        Return _level.AltExternalDevices(foo, True)
+                        Return _level.AltExternalDevices(_local_index, True)
                     Else
                         Return MyBase.AltExternalDevices(index, _indexes_normalized)
                     End If
@@ -1697,15 +1697,15 @@ Public Class LeveledFeeder
     Public Overrides ReadOnly Property AltConductorExtensions(index As UInteger, _indexes_normalized As Boolean) As LayoutDependentArrangement
         Get
             Dim _level As LowerLeveledFeeder
-            Dim foo As Integer
+            Dim _local_index As Integer
             If _indexes_normalized = True Then
                 Return MyBase.AltConductorExtensions(index, _indexes_normalized)
             Else
                 If ref?.Group IsNot Nothing Then
                     Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-                    _level = l._determine_level_and_local_index(index, Nothing, foo)
+                    _level = l._determine_level_and_local_index(index, Nothing, _local_index)
                     If _level IsNot Nothing Then
-                        Return _level.AltConductorExtensions(foo, True)
+                        Return _level.AltConductorExtensions(_local_index, True)
                     Else
                         Return MyBase.AltConductorExtensions(index, _indexes_normalized)
                     End If
@@ -1723,13 +1723,13 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _db_description_change(_description As String, _index As UInteger, Optional _side As FeederSide = FeederSide.One)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(_index, Nothing, foo)
+            _level = l._determine_level_and_local_index(_index, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._db_description_change(_description, foo, _side) Else MyBase._db_description_change(_description, _index, _side)
+            If _level IsNot Nothing Then _level._db_description_change(_description, _local_index, _side) Else MyBase._db_description_change(_description, _index, _side)
         End If
     End Sub
     ''' <summary>
@@ -1737,13 +1737,13 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Sub _db_cable_change(_description As String, _incomer_block As String, _index As UInteger, Optional _side As FeederSide = FeederSide.One)
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
 
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(_index, Nothing, foo)
+            _level = l._determine_level_and_local_index(_index, Nothing, _local_index)
 
-            If _level IsNot Nothing Then _level._db_cable_change(_description, _incomer_block, foo, _side) Else MyBase._db_cable_change(_description, _incomer_block, _index, _side)
+            If _level IsNot Nothing Then _level._db_cable_change(_description, _incomer_block, _local_index, _side) Else MyBase._db_cable_change(_description, _incomer_block, _index, _side)
         End If
     End Sub
     ''' <summary>
@@ -1752,13 +1752,13 @@ Public Class LeveledFeeder
     ''' </summary>
     Public Overrides Function _normalize_index(_index As UInteger) As UInteger
         Dim _level As LowerLeveledFeeder
-        Dim foo As Integer
+        Dim _local_index As Integer
         If ref?.Group IsNot Nothing Then
             Dim l As LeveledOM = DirectCast(ref.Group, LeveledOM)
-            _level = l._determine_level_and_local_index(_index, Nothing, foo)
+            _level = l._determine_level_and_local_index(_index, Nothing, _local_index)
 
             If _level IsNot Nothing Then
-                Return foo
+                Return _local_index
             Else
                 ' A way owned by no level keeps its global index.
                 Return _index
