@@ -485,12 +485,10 @@ Namespace Elements
         Return _undo_history.Undo()
     End Function
     Protected Function _create_undo_action_from_copy(_copy As BasicElement(Of TypeGraphic))
-        Dim bea As New BasicElementReplaceUndoAction(Me, _copy)
-        _add_undo_item(bea)
+        _add_undo_item(New BasicElementReplaceUndoAction(Me, _copy))
     End Function
     Protected Function _create_undo_graphic()
-        Dim bea As New ReplaceFigureUndoAction(Me)
-        _add_undo_item(bea)
+        _add_undo_item(New ReplaceFigureUndoAction(Me))
     End Function
     Protected Overridable Sub _store_figure_for_undo()
 
@@ -507,12 +505,10 @@ Namespace Elements
 
 
         Dim m As Object = Internal.ECSMatrix.Clone
-        Dim emua As New ECSMatrixUndoAction(Me, m)
-        _add_undo_item(emua)
+        _add_undo_item(New ECSMatrixUndoAction(Me, m))
     End Sub
     Protected Overridable Sub _store_layer_for_undo()
-        Dim lua As New LayerUndoAction(Me, Layer)
-        _add_undo_item(lua)
+        _add_undo_item(New LayerUndoAction(Me, Layer))
     End Sub
     ''' <summary>
     ''' A copy of the whole element is stored only once per undo step; it is skipped if a
