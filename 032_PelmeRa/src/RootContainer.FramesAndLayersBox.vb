@@ -77,17 +77,17 @@ Partial Public Class RootContainer
         If _active_layer IsNot Nothing AndAlso _
             _layers_frames_dictionary.ContainsKey(_active_layer) AndAlso
             Not _suppress_change_of_frame Then
-            Dim pako As Frame = _layers_frames_dictionary.Item(_active_layer)
-            Dim _ins_frame As vdInsert = pako._frame_figure
-            pako._frame_size = _frame_size
-            pako._show_frame = visible
+            Dim _active_frame As Frame = _layers_frames_dictionary.Item(_active_layer)
+            Dim _ins_frame As vdInsert = _active_frame._frame_figure
+            _active_frame._frame_size = _frame_size
+            _active_frame._show_frame = visible
             ' The active frame is rebuilt before visibility is applied, so the shown or hidden
             ' state set below is the one that remains.
             _make_active_frame(_active_layer, update_possition)
-            If pako._show_frame Then
-                pako._frame_figure.visibility = vdFigure.VisibilityEnum.Visible
+            If _active_frame._show_frame Then
+                _active_frame._frame_figure.visibility = vdFigure.VisibilityEnum.Visible
             Else
-                pako._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
+                _active_frame._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
             End If
             _doc.Redraw(True)
         End If
@@ -100,8 +100,8 @@ Partial Public Class RootContainer
             Try
                 If _active_layer IsNot Nothing AndAlso _
                     _layers_frames_dictionary.ContainsKey(_active_layer) Then
-                    Dim pako As Frame = _layers_frames_dictionary.Item(_active_layer)
-                    Dim _ins_frame As vdInsert = pako._frame_figure
+                    Dim _active_frame As Frame = _layers_frames_dictionary.Item(_active_layer)
+                    Dim _ins_frame As vdInsert = _active_frame._frame_figure
                     If _ins_frame IsNot Nothing Then
                         If visible Then
                             ' The insertion point is copied before the block's project info is
@@ -116,11 +116,11 @@ Partial Public Class RootContainer
                                 _layer_guid = _active_layer.XProperties.Item("Layer_GUID")
                             End If
                             SetProjectInfoToFrameBlock(_schematics_control._main, ElectricalOMCommon.DrawingCommands.ModuleParentEnum.Schematic, _
-                                                       pako._frame_figure.Block, details, doc, sheet, _layer_guid)
+                                                       _active_frame._frame_figure.Block, details, doc, sheet, _layer_guid)
                             _ins_frame.InsertionPoint = _gpoint
                             _ins_frame.Update()
                         Else
-                            pako._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
+                            _active_frame._frame_figure.visibility = vdFigure.VisibilityEnum.Invisible
                         End If
                         ' No redraw happens while the main form is opening a file or when the
                         ' caller has asked to skip redraws after a page change.
