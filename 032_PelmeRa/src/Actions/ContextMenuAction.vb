@@ -105,8 +105,8 @@ Namespace Actions
                                     ' The list is copied first because adding an item to another
                                     ' dropdown takes it out of its current owner, which would
                                     ' change the collection while it is being enumerated.
-                                    For Each o1 As ToolStripItem In CType(subitem, ToolStripDropDownItem).DropDownItems.Cast(Of ToolStripItem)().ToList()
-                                        CType(item, ToolStripDropDownItem).DropDownItems.Add(o1)
+                                    For Each couplingCommand As ToolStripItem In CType(subitem, ToolStripDropDownItem).DropDownItems.Cast(Of ToolStripItem)().ToList()
+                                        CType(item, ToolStripDropDownItem).DropDownItems.Add(couplingCommand)
                                     Next
                                     Continue For
                                 End If
@@ -233,54 +233,54 @@ Namespace Actions
                         Dim help_ As Boolean = (x > 0)
                         If (TypeOf _a(4).tag Is SingleSourceOM) Then help_ = True  'particular case for single source supply
                         If help_ Then
-                            Dim repoflt As _MenuItem = New _MenuItem(.Items.Item(x)._label, x, Nothing)
-                            repoflt.Tag = .Items.Item(x)
-                            CType(item, ToolStripDropDownItem).DropDownItems.Add(repoflt)
-                            AddHandler CType(repoflt, ToolStripItem).Click, AddressOf _menu_item_click_handler
+                            Dim childItem As _MenuItem = New _MenuItem(.Items.Item(x)._label, x, Nothing)
+                            childItem.Tag = .Items.Item(x)
+                            CType(item, ToolStripDropDownItem).DropDownItems.Add(childItem)
+                            AddHandler CType(childItem, ToolStripItem).Click, AddressOf _menu_item_click_handler
                         End If
                     Next
                 End With
             ElseIf (_a(0).CompareTo("Install power supply") = 0) Then
-                Dim repoflt As _MenuItem = New _MenuItem("Install immediate power supply", 0, My.Resources.gen)
-                CType(item, ToolStripDropDownItem).DropDownItems.Add(repoflt)
-                AddHandler CType(repoflt, ToolStripItem).Click, AddressOf _menu_item_click_handler
+                Dim childItem As _MenuItem = New _MenuItem("Install immediate power supply", 0, My.Resources.gen)
+                CType(item, ToolStripDropDownItem).DropDownItems.Add(childItem)
+                AddHandler CType(childItem, ToolStripItem).Click, AddressOf _menu_item_click_handler
                 'make another item
-                repoflt = New _MenuItem("Install supply from ...", 1, My.Resources.install_power_supply)
-                CType(item, ToolStripDropDownItem).DropDownItems.Add(repoflt)
-                AddHandler CType(repoflt, ToolStripItem).Click, AddressOf _menu_item_click_handler
+                childItem = New _MenuItem("Install supply from ...", 1, My.Resources.install_power_supply)
+                CType(item, ToolStripDropDownItem).DropDownItems.Add(childItem)
+                AddHandler CType(childItem, ToolStripItem).Click, AddressOf _menu_item_click_handler
                 ' "Install supply from ..." is enabled only when _a(2) holds at least one element.
-                repoflt.Enabled = ((_a.Length > 2) AndAlso (_a(2) IsNot Nothing) AndAlso (_a(2).Length > 0))
+                childItem.Enabled = ((_a.Length > 2) AndAlso (_a(2) IsNot Nothing) AndAlso (_a(2).Length > 0))
 
             ElseIf (_a(0).CompareTo("Coupling") = 0) Then
                 'do the coupler
                 Dim state As Boolean = _a(2)
-                Dim repoflt As _MenuItem
-                repoflt = New _MenuItem("Make coupler closed", 0, Nothing)
+                Dim childItem As _MenuItem
+                childItem = New _MenuItem("Make coupler closed", 0, Nothing)
                 ' A True state enables only "closed" and a False state only "open". "Decouple" is
                 ' always enabled.
-                repoflt.Enabled = state
-                CType(item, ToolStripDropDownItem).DropDownItems.Add(repoflt)
-                AddHandler CType(repoflt, ToolStripItem).Click, AddressOf _menu_item_click_handler
-                repoflt = New _MenuItem("Make coupler open", 1, Nothing)
-                repoflt.Enabled = Not state
-                CType(item, ToolStripDropDownItem).DropDownItems.Add(repoflt)
-                AddHandler CType(repoflt, ToolStripItem).Click, AddressOf _menu_item_click_handler
-                repoflt = New _MenuItem("Decouple", 2, Nothing)
-                CType(item, ToolStripDropDownItem).DropDownItems.Add(repoflt)
-                AddHandler CType(repoflt, ToolStripItem).Click, AddressOf _menu_item_click_handler
+                childItem.Enabled = state
+                CType(item, ToolStripDropDownItem).DropDownItems.Add(childItem)
+                AddHandler CType(childItem, ToolStripItem).Click, AddressOf _menu_item_click_handler
+                childItem = New _MenuItem("Make coupler open", 1, Nothing)
+                childItem.Enabled = Not state
+                CType(item, ToolStripDropDownItem).DropDownItems.Add(childItem)
+                AddHandler CType(childItem, ToolStripItem).Click, AddressOf _menu_item_click_handler
+                childItem = New _MenuItem("Decouple", 2, Nothing)
+                CType(item, ToolStripDropDownItem).DropDownItems.Add(childItem)
+                AddHandler CType(childItem, ToolStripItem).Click, AddressOf _menu_item_click_handler
             ElseIf (_a(0).CompareTo("Extension Board Functions") = 0) Then
                 'this is exception for extension board
                 Dim fx = _a(2)
-                Dim repoflt As _MenuItem
-                repoflt = New _MenuItem("Hide conductor", 0, Nothing)
+                Dim childItem As _MenuItem
+                childItem = New _MenuItem("Hide conductor", 0, Nothing)
                 ' The conductor flag enables exactly one of Hide or Show.
-                repoflt.Enabled = CBool(fx)
-                CType(item, ToolStripDropDownItem).DropDownItems.Add(repoflt)
-                AddHandler CType(repoflt, ToolStripItem).Click, AddressOf _menu_item_click_handler
-                repoflt = New _MenuItem("Show conductor", 1, Nothing)
-                repoflt.Enabled = Not fx
-                CType(item, ToolStripDropDownItem).DropDownItems.Add(repoflt)
-                AddHandler CType(repoflt, ToolStripItem).Click, AddressOf _menu_item_click_handler
+                childItem.Enabled = CBool(fx)
+                CType(item, ToolStripDropDownItem).DropDownItems.Add(childItem)
+                AddHandler CType(childItem, ToolStripItem).Click, AddressOf _menu_item_click_handler
+                childItem = New _MenuItem("Show conductor", 1, Nothing)
+                childItem.Enabled = Not fx
+                CType(item, ToolStripDropDownItem).DropDownItems.Add(childItem)
+                AddHandler CType(childItem, ToolStripItem).Click, AddressOf _menu_item_click_handler
 
             ElseIf (_a(0).CompareTo("Reset label location") = 0) OrElse ((_a.Length > 2) AndAlso (TypeOf _a(2) Is TieConnection)) Then
                 'the logic for next here it always register the result
