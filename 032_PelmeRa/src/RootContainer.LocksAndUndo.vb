@@ -202,12 +202,12 @@ Partial Public Class RootContainer
     ''' instead of a selector.
     ''' </summary>
     Public Sub _bring_up_available_switchboards_before(ByVal _switchboard As SwitchBoardOM)
-        Dim _anafora = Function(_other As SwitchBoardOM)
+        Dim _apply_choice = Function(_other As SwitchBoardOM)
                            Return ApplyCoupling(_switchboard, _other)
                        End Function
         Dim _options = _available_switchboards(_switchboard, False)
         If _options.Length > 0 Then
-            Dim _selection As New SupplySelector(_anafora,
+            Dim _selection As New SupplySelector(_apply_choice,
         _options, "Switchboard Selection", False)
         Else
             System.Windows.Forms.MessageBox.Show("There is no switchboard available for coupling before.",
@@ -223,12 +223,12 @@ Partial Public Class RootContainer
     ''' choice goes to ApplyCouplingAfter.
     ''' </summary>
     Public Sub _bring_up_available_switchboards_after(ByVal _switchboard As SwitchBoardOM)
-        Dim _anafora = Function(_other As SwitchBoardOM)
+        Dim _apply_choice = Function(_other As SwitchBoardOM)
                            Return ApplyCouplingAfter(_switchboard, _other)
                        End Function
         Dim _options = _available_switchboards(_switchboard, True)
         If _options.Length > 0 Then
-            Dim _selection As New SupplySelector(_anafora,
+            Dim _selection As New SupplySelector(_apply_choice,
         _options, "Switchboard Selection", False)
         Else
             System.Windows.Forms.MessageBox.Show("There is no switchboard available for coupling after.",
@@ -240,12 +240,12 @@ Partial Public Class RootContainer
         End If
     End Sub
     Public Sub _bring_up_available_layout_managers(_switchboard As SwitchBoardOM)
-        Dim _anafora = Function(_manager As LayoutManager)
+        Dim _apply_choice = Function(_manager As LayoutManager)
                            Return ApplyLayoutManager(_switchboard, _manager)
                        End Function
         Dim _options = _available_layout_managers(_switchboard)
         If _options.Count > 0 Then
-            Dim _selection As New SupplySelector(_anafora,
+            Dim _selection As New SupplySelector(_apply_choice,
         _options, "Management Selection", False)
         Else
             MsgBox("There is nothing to do.")
@@ -761,7 +761,7 @@ Partial Public Class RootContainer
     Public Sub _reconnect_distribution_circuit(ByVal _group As GroupOM)
         Me._copy_for_undo()
 
-        Dim _anafora1 = Function(_selection As SupplySelectionX.SupplySelection)
+        Dim _apply_choice = Function(_selection As SupplySelectionX.SupplySelection)
                             Dim _capture As New ReconnectCapture(Nothing) With {.Circuit2 = _group, .Root = Me}
                             _capture.ReconnectOrphan(_selection)
                         End Function
@@ -794,7 +794,7 @@ Partial Public Class RootContainer
                                                                      True, _unselectables)
 
 
-        Me._supply_selection_dialog = New SupplySelectionX(_anafora1, _options2, _group, Me)
+        Me._supply_selection_dialog = New SupplySelectionX(_apply_choice, _options2, _group, Me)
         Dim _downstream As SwitchBoardOM = TryCast(_group, SwitchBoardOM)
         ' A picked group that is no switchboard offers no tie ways.
         Me._supply_selection_dialog.TieWays =
