@@ -31,12 +31,12 @@ Partial Public Class RootContainer
         'Nothing to do:
         If _ties.Count = 0 OrElse Not TypeOf _circuit Is LayoutOM Then Return Nothing
 
-        Dim _radical = New HashSet(Of SwitchBoardOM)(_tie_sections.Keys)
-        If _radical.Count = 0 Then Return Nothing
+        Dim _section_boards = New HashSet(Of SwitchBoardOM)(_tie_sections.Keys)
+        If _section_boards.Count = 0 Then Return Nothing
 
         'Visit the layouts the tie sections are pulled along by:
         Dim _pulled_along = New HashSet(Of Object)
-        For Each _board In _radical
+        For Each _board In _section_boards
             Dim _layout As LayoutOM = _board.LayoutManager
             Dim _risk As Integer = 0
             ' The walk goes up the parents and stops at the top, after 100 steps, or at a layout
@@ -53,14 +53,14 @@ Partial Public Class RootContainer
         If Not _pulled_along.Contains(RootContainer._active_of(_circuit)) Then Return Nothing
 
         'Recursively: total - (sub sections) + (any pulled subsection of that section's row):
-        Return RootContainer._box_without_sections(DirectCast(RootContainer._active_of(_circuit), LayoutOM), _radical, _pulled_along)
+        Return RootContainer._box_without_sections(DirectCast(RootContainer._active_of(_circuit), LayoutOM), _section_boards, _pulled_along)
 
     End Function
 
     'The active switchboard of _o when it is a switchboard, else _o itself:
     Private Shared Function _active_of(_o As Object) As Object
         ' Every set and comparison in the box code goes through this, so the alternate
-        ' switchboards of one board count as one. Any new lookup in _radical or _holding must use
+        ' switchboards of one board count as one. Any new lookup in _sections or _holding must use
         ' it as well.
         Dim _board = TryCast(_o, SwitchBoardOM)
         If _board Is Nothing Then Return _o
@@ -475,17 +475,17 @@ Partial Public Class RootContainer
 
         If _visited Is Nothing Then _visited = New HashSet(Of SwitchBoardOM)
 
-        Dim _radical = _board.ActiveSwitchboard
+        Dim _active_board = _board.ActiveSwitchboard
         ' Visits are keyed by active switchboard. A revisit returns at once, which ends any cycle
         ' of ties.
-        If Not _visited.Add(_radical) Then Return
+        If Not _visited.Add(_active_board) Then Return
 
-        For Each tie In _ties.Where(Function(x) _radical.Switchboards.Contains(x.EndA) OrElse _radical.Switchboards.Contains(x.EndB)).ToList()
+        For Each tie In _ties.Where(Function(x) _active_board.Switchboards.Contains(x.EndA) OrElse _active_board.Switchboards.Contains(x.EndB)).ToList()
             ' Only conducting, non-ring ties that feed no board yet are followed.
             If tie.Conducts() AndAlso Not tie.Ring AndAlso tie.FedEnd() Is Nothing Then
 
                 'Feed through the tie to the other end's board
-                Dim _end As SwitchBoardOM = If(_radical.Switchboards.Contains(tie.EndA), tie.EndA, tie.EndB)
+                Dim _end As SwitchBoardOM = If(_active_board.Switchboards.Contains(tie.EndA), tie.EndA, tie.EndB)
                 Dim _other As SwitchBoardOM = tie.OtherEnd(_end)
                 ' An end already visited already has a supply in this pass, so feeding it through
                 ' the tie would close a loop.
