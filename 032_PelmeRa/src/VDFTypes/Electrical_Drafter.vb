@@ -234,10 +234,10 @@ Namespace VDFTypes
                 Dim _g As GroupOM = TryCast(_c.TreeNode.Tag, GroupOM)
                 If _g Is Nothing Then Return False
 
-                Dim _piz As List(Of PositionInformation) = _g._position_information(True)
-                If _piz Is Nothing Then Return False
+                Dim _positions As List(Of PositionInformation) = _g._position_information(True)
+                If _positions Is Nothing Then Return False
 
-                For Each _pi As PositionInformation In _piz
+                For Each _pi As PositionInformation In _positions
                     If _pi IsNot Nothing Then
 
                         Dim _cx As SwitchBoardOM = TryCast(_pi._circuit, SwitchBoardOM)
@@ -463,14 +463,14 @@ Namespace VDFTypes
 
         Protected Overrides Function _label_rectangle_insertion_point_to_box(ByVal _insert_box As Box, ByVal _label_box As Box, ByVal _pt As gPoint) As gPoint
             Dim _ret As gPoint = New gPoint
-            Dim _odt = _orientation.GetType()
-            If _odt Is GetType(Bottom) OrElse _odt Is GetType(Top) Then
+            Dim _orientation_type = _orientation.GetType()
+            If _orientation_type Is GetType(Bottom) OrElse _orientation_type Is GetType(Top) Then
                 ' Bottom or Top places the label to the right of the symbol, centred vertically,
                 ' _pad_label away. With an insert box max x of 10, a pad of 1 and a label min x of
                 ' 0, x = 11. Other orientations return the origin.
                 _ret.y = _insert_box.MidPoint.y - _label_box.MidPoint.y
                 _ret.x = _insert_box.Max.x + _pad_label - _label_box.Min.x
-            ElseIf _odt Is GetType(Left) OrElse _odt Is GetType(Right) Then
+            ElseIf _orientation_type Is GetType(Left) OrElse _orientation_type Is GetType(Right) Then
                 ' Left or Right places the label above the symbol, centred horizontally.
                 _ret.x = _insert_box.MidPoint.x - _label_box.MidPoint.x
                 _ret.y = _insert_box.Max.y + _pad_label - _label_box.Min.y
@@ -504,8 +504,8 @@ Namespace VDFTypes
                 _ret.Add(_l)
             End If
             'explode the insert block into its parts and add them to the collection
-            Dim _enz = MyBase.Explode()
-            For Each _fig As vdFigure In _enz
+            Dim _exploded = MyBase.Explode()
+            For Each _fig As vdFigure In _exploded
                 _ret.Add(_fig)
             Next
             Return _ret
@@ -606,8 +606,8 @@ Namespace VDFTypes
                 _ret.Add(_l)
             End If
             'explode the insert block into its parts and add them to the collection
-            Dim _enz = MyBase.Explode()
-            For Each _fig As vdFigure In _enz
+            Dim _exploded = MyBase.Explode()
+            For Each _fig As vdFigure In _exploded
                 _ret.Add(_fig)
             Next
             Return _ret
@@ -616,11 +616,11 @@ Namespace VDFTypes
         Protected Overrides Function _get_label_matrix(Optional ByVal _label_reversed As Boolean = False) As Matrix
             Dim _ret As Matrix
             If _orientation IsNot Nothing Then
-                Dim odt = _orientation.GetType()
+                Dim _orientation_type = _orientation.GetType()
                 Dim _mx As Matrix
-                If odt Is GetType(Bottom) OrElse odt Is GetType(Top) Then
+                If _orientation_type Is GetType(Bottom) OrElse _orientation_type Is GetType(Top) Then
                     _mx = _matrix_rotate_pos()
-                ElseIf odt Is GetType(Left) OrElse odt Is GetType(Right) Then
+                ElseIf _orientation_type Is GetType(Left) OrElse _orientation_type Is GetType(Right) Then
                     _mx = Matrix.Identity
                 End If
                 _ret = _mx
