@@ -316,18 +316,18 @@ Partial Public Class SchematicsControl
                             drawColor = railsender._pen_vdcolor.SystemColor
                         End If
 
-                        Dim gstp As vdGdiPenStyle
+                        Dim railPenStyle As vdGdiPenStyle
                         If isPrinting(render) = False Then
-                            gstp = New vdGdiPenStyle(drawColor, 100)
+                            railPenStyle = New vdGdiPenStyle(drawColor, 100)
                         Else
-                            gstp = New vdGdiPenStyle(drawColor, 255)
+                            railPenStyle = New vdGdiPenStyle(drawColor, 255)
                         End If
                         ActiveDoc.FreezeEntityDrawEvents.Push(True)
-                        render.LockPenStyle = gstp
+                        render.LockPenStyle = railPenStyle
                         fig.Draw(render)
                         render.LockPenStyle = Nothing
                         ActiveDoc.FreezeEntityDrawEvents.Pop()
-                        gstp = Nothing
+                        railPenStyle = Nothing
                         cancel = True
                         Exit Sub
                     ElseIf ColoringMethod = EnumColoringMethod.Status Then
