@@ -462,11 +462,11 @@ Partial Public Class RootContainer
                                     Dim circ = swb.Supplies(swb.Switchboards.IndexOf(itm))
 
                                     If TypeOf circ Is SingleSourceOM Then
-                                        Dim sourcee As supply = circ.TreeNode
+                                        Dim sourceNode As supply = circ.TreeNode
 
-                                        If sourcee.ParallelSourcesCount() > 1 Then
+                                        If sourceNode.ParallelSourcesCount() > 1 Then
 
-                                            If sourcee.ParallelSources.Contains(sup) Then
+                                            If sourceNode.ParallelSources.Contains(sup) Then
 
                                                 ' Conductor drawing is suppressed for each close and
                                                 ' the previous value is restored. The redraw comes
@@ -490,9 +490,9 @@ Partial Public Class RootContainer
                                             End If
                                         End If
 
-                                        If sourcee.ParallelNonIndenticalSourcesCount() > 1 Then
+                                        If sourceNode.ParallelNonIndenticalSourcesCount() > 1 Then
 
-                                            If sourcee.ParallelNonIndenticalSources.Contains(sup) Then
+                                            If sourceNode.ParallelNonIndenticalSources.Contains(sup) Then
 
                                                 Dim oldvalue = Functions.SkipRaiseDrawConductor
                                                 Functions.SkipRaiseDrawConductor = True
