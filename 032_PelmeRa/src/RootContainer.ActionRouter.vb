@@ -803,13 +803,13 @@ Partial Public Class RootContainer
 
                     Case "Move supply up"
 
-                        Dim ism As Object = State.Arguments(1)
+                        Dim movedIndex As Object = State.Arguments(1)
 
                         State.Container.TreeView._RaiseNeedsBeginUndo("Move supply up", False, undoKey)
 
                         ' After the supply order changes, the ties of the active switchboard are
                         ' synchronised again.
-                        CType(State.Extra, SwitchBoardOM)._move_supply_up(CType(ism, Integer))
+                        CType(State.Extra, SwitchBoardOM)._move_supply_up(CType(movedIndex, Integer))
 
                         State.Container._sync_ties_at(CType(State.Extra, SwitchBoardOM).ActiveSwitchboard)
 
@@ -820,11 +820,11 @@ Partial Public Class RootContainer
 
                     Case "Move supply down"
 
-                        Dim ism As Object = State.Arguments(1)
+                        Dim movedIndex As Object = State.Arguments(1)
 
                         State.Container.TreeView._RaiseNeedsBeginUndo("Move supply down", False, undoKey)
 
-                        CType(State.Extra, SwitchBoardOM)._move_supply_down(CInt(ism))
+                        CType(State.Extra, SwitchBoardOM)._move_supply_down(CInt(movedIndex))
 
                         State.Container._sync_ties_at(CType(State.Extra, SwitchBoardOM).ActiveSwitchboard)
 
