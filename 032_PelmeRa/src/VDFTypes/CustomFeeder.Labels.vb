@@ -125,11 +125,11 @@ Namespace VDFTypes
             ' is brought back to local coordinates first.
             Dim _matrix As Matrix = ECSMatrix.GetInvertion
 
-            Dim _apc As New gPoint
+            Dim _local_pos As New gPoint
 
-            _matrix.TransformPt(_cursor_pos, _apc)
+            _matrix.TransformPt(_cursor_pos, _local_pos)
 
-            _label_two.InsertionPoint = _apc
+            _label_two.InsertionPoint = _local_pos
 
             _label_two.Update()
 
@@ -146,11 +146,11 @@ Namespace VDFTypes
             ' where it is.
             Dim _m3 As Matrix = _matrix * _m2
 
-            Dim _apc As New gPoint
+            Dim _local_pos As New gPoint
 
-            _m3.TransformPt(_cursor_pos, _apc)
+            _m3.TransformPt(_cursor_pos, _local_pos)
 
-            _label_rectangle._label_one.InsertionPoint = _apc
+            _label_rectangle._label_one.InsertionPoint = _local_pos
 
             _label_rectangle._label_one.Update()
 
