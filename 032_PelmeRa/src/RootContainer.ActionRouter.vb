@@ -2614,13 +2614,13 @@ Partial Public Class RootContainer
                         ' to 3".
                         State.Container.TreeView._RaiseNeedsBeginUndo("Change number of levels to " & val, True, undoKey)
 
-                        Dim _lvred_bbdctab As LeveledOM = TryCast(State.Extra, LeveledOM)
+                        Dim _leveled_board As LeveledOM = TryCast(State.Extra, LeveledOM)
 
                         ' A circuit that is not leveled is first rebuilt with RecreateDB into a
                         ' LeveledOM, and the levels are set on that.
-                        If _lvred_bbdctab Is Nothing Then _lvred_bbdctab = CType(State.Extra.RecreateDB(0, True), LeveledOM)
+                        If _leveled_board Is Nothing Then _leveled_board = CType(State.Extra.RecreateDB(0, True), LeveledOM)
 
-                        _lvred_bbdctab._set_number_of_levels(val)
+                        _leveled_board._set_number_of_levels(val)
 
                         State.Container.TreeView._RaiseNeedsEndUndo(undoKey)
 
