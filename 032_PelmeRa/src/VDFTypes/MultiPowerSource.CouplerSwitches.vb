@@ -100,13 +100,13 @@ Namespace VDFTypes
             Return Not _tie Is Nothing AndAlso Not _tie.CableEnd() Is _slot_at(index)
         End Function
         Private Function _slot_at(index As UInt32) As SwitchBoardOM
-            Dim _ditto = TryCast(ref?.Group, SwitchBoardOM)
+            Dim _owner_board = TryCast(ref?.Group, SwitchBoardOM)
             ' A missing group or an index past the switchboards yields Nothing rather than an
             ' exception.
-            If _ditto Is Nothing OrElse index >= _ditto.Switchboards.Length Then
+            If _owner_board Is Nothing OrElse index >= _owner_board.Switchboards.Length Then
                 Return Nothing
             End If
-            Return TryCast(_ditto.Switchboards(index), SwitchBoardOM)
+            Return TryCast(_owner_board.Switchboards(index), SwitchBoardOM)
         End Function
         Private Function _tie_of_slot(index As UInt32) As TieConnection
             ' Any exception while resolving the tie is treated as no tie.
