@@ -85,10 +85,10 @@ Namespace Groups
             Atoms.Insert(idx, where)
             _handle_coord_and_floating(where, idx)
             _prepare_circuit_for_vdraw(where, idx)
-            ' The small three-phase regrow runs only for phase 6 circuits and never during a
+            ' The small three-phase regrow runs only for L1L2L3 circuits and never during a
             ' parallel submit, auto import, open/close switch or copy, where the layout is rebuilt
             ' by other means.
-            If Me.Small3ph AndAlso where.Phase = 6 AndAlso Not GlobalData.UnderParallelOperationSumbit AndAlso Not GlobalData._flag_under_auto_import AndAlso Not GlobalData.UnderOpenCloseSwitch AndAlso Not _copying Then ' 1.2.39c 
+            If Me.Small3ph AndAlso where.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 AndAlso Not GlobalData.UnderParallelOperationSumbit AndAlso Not GlobalData._flag_under_auto_import AndAlso Not GlobalData.UnderOpenCloseSwitch AndAlso Not _copying Then ' 1.2.39c 
                 ' The flag is raised only for the duration of this Regrow call.
                 Algo._regrow_no_layout_for_3PhSmall = True
                 Me.Regrow()
@@ -105,7 +105,7 @@ Namespace Groups
             ' In other Containers corresponding _Add index is needed for outside refs. we need to follow same architecture in the layout
             _handle_coord_and_floating(where, idx)
             _prepare_circuit_for_vdraw(where, idx)
-            If Me.Small3ph AndAlso where.Phase = 6 AndAlso Not GlobalData.UnderParallelOperationSumbit AndAlso Not GlobalData._flag_under_auto_import AndAlso Not GlobalData.UnderOpenCloseSwitch AndAlso Not _copying Then ' 1.2.39c added check for GlobalData.UnderOpenCloseSwitch.
+            If Me.Small3ph AndAlso where.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 AndAlso Not GlobalData.UnderParallelOperationSumbit AndAlso Not GlobalData._flag_under_auto_import AndAlso Not GlobalData.UnderOpenCloseSwitch AndAlso Not _copying Then ' 1.2.39c added check for GlobalData.UnderOpenCloseSwitch.
                 Algo._regrow_no_layout_for_3PhSmall = True
                 Me.Regrow()
                 Algo._regrow_no_layout_for_3PhSmall = False
@@ -169,7 +169,7 @@ Namespace Groups
             _index = If(_index Is Nothing, Atoms.IndexOf(where), _index)
             Atoms.RemoveAt(_index)
             If _dispose Then where.Dispose()
-            If Me.Small3ph AndAlso where.Phase = 6 AndAlso Not GlobalData.UnderParallelOperationSumbit AndAlso Not GlobalData._flag_under_auto_import AndAlso Not GlobalData.UnderOpenCloseSwitch AndAlso Not _copying Then ' 1.2.39c added check for GlobalData.UnderOpenCloseSwitch.
+            If Me.Small3ph AndAlso where.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 AndAlso Not GlobalData.UnderParallelOperationSumbit AndAlso Not GlobalData._flag_under_auto_import AndAlso Not GlobalData.UnderOpenCloseSwitch AndAlso Not _copying Then ' 1.2.39c added check for GlobalData.UnderOpenCloseSwitch.
                 Algo._regrow_no_layout_for_3PhSmall = True
                 Me.Regrow()
                 Algo._regrow_no_layout_for_3PhSmall = False
