@@ -54,8 +54,8 @@ Public Class Functions
     Public Shared Function _single_phase(
         _phase As ElectricalOMCommon.Elements.Phase) As Boolean
 
-        ' Only phase values 0, 1 and 2 count as single phase.
-        Return _phase = 0 Or _phase = 1 Or _phase = 2
+        ' Only L1, L2 and L3 count as single phase.
+        Return _phase = ElectricalOMCommon.Elements.Phase.L1 Or _phase = ElectricalOMCommon.Elements.Phase.L2 Or _phase = ElectricalOMCommon.Elements.Phase.L3
 
     End Function
 
