@@ -449,25 +449,25 @@ Public Class LogarithmicScale
             rect.HatchProperties.FillBkColor.SystemColor = Document.Palette.Background
         End If
         rect.Update()
-        Dim keep As Double
+        Dim wholePart As Double
         If Me.NonLogScale Then
-            keep = Math.Floor(Me.minY)
+            wholePart = Math.Floor(Me.minY)
         Else
             ' Decade exponent of minY: 0.01 gives -2, so the first step is 10 ^ -2 = 0.01.
-            keep = Math.Floor(Math.Log10(Me.minY))
+            wholePart = Math.Floor(Math.Log10(Me.minY))
         End If
 
-        Dim step1 As Double
+        Dim gridStep As Double
         If Me.NonLogScale Then
-            step1 = Me.NonLogScalesStepY
+            gridStep = Me.NonLogScalesStepY
         Else
-            step1 = 10 ^ keep
+            gridStep = 10 ^ wholePart
         End If
 
         Dim Ki As Double
         If Me.NonLogScale Then
             ' Linear mode starts from the fractional part of minY: 2.5 gives 0.5.
-            Ki = Me.minY - keep
+            Ki = Me.minY - wholePart
         Else
             Ki = Me.minY
         End If
@@ -492,11 +492,11 @@ Public Class LogarithmicScale
 
             If Me.IsInteger(KiRounded) Then
 
-                Dim step2 As Double = TextHeightY * 2 / 3
+                Dim tickLength As Double = TextHeightY * 2 / 3
                 Dim line As New vdLine(Document, Y1, Y2)
                 ' Extends the major line past the left edge by two-thirds of a text height,
                 ' forming a tick mark.
-                line.StartPoint.x -= 1 * step2
+                line.StartPoint.x -= 1 * tickLength
 
 
                 line.MatchProperties(Me, Document)
@@ -506,14 +506,14 @@ Public Class LogarithmicScale
                 ' In log mode the exponent is log10 of Ki, so 1000 gives 3.
                 If (Me.AxesStyle = EnumAxesStyle.Power) Then
 
-                    lineNumber = New vdText(Me.Document, 10, New gPoint(Y1.x - 3 * step2, Y1.y), Me.TextHeightY)
+                    lineNumber = New vdText(Me.Document, 10, New gPoint(Y1.x - 3 * tickLength, Y1.y), Me.TextHeightY)
                     If Me.NonLogScale Then
-                        lineText = New vdText(Me.Document, Math.Round(Ki), New gPoint(Y1.x - 2.75 * step2, Y1.y + 1.2 * step2), Me.TextHeightY * 2 / 3)
+                        lineText = New vdText(Me.Document, Math.Round(Ki), New gPoint(Y1.x - 2.75 * tickLength, Y1.y + 1.2 * tickLength), Me.TextHeightY * 2 / 3)
                     Else
-                        lineText = New vdText(Me.Document, Math.Round(Math.Log(Ki, 10)), New gPoint(Y1.x - 2.75 * step2, Y1.y + 1.2 * step2), Me.TextHeightY * 2 / 3)
+                        lineText = New vdText(Me.Document, Math.Round(Math.Log(Ki, 10)), New gPoint(Y1.x - 2.75 * tickLength, Y1.y + 1.2 * tickLength), Me.TextHeightY * 2 / 3)
                     End If
                 Else
-                    lineNumber = New vdText(Me.Document, Math.Round(Ki, 2), New gPoint(Y1.x - 3 * step2, Y1.y), Me.TextHeightY)
+                    lineNumber = New vdText(Me.Document, Math.Round(Ki, 2), New gPoint(Y1.x - 3 * tickLength, Y1.y), Me.TextHeightY)
                 End If
                 lineNumber.HorJustify = VdConstHorJust.VdTextHorRight
                 lineNumber.PenColor = Me.TextColor
@@ -570,7 +570,7 @@ Public Class LogarithmicScale
                 End If
 
             End If
-            Ki += step1
+            Ki += gridStep
 
             Dim NextKiRounded As Object
             If Me.NonLogScale Then
@@ -582,15 +582,15 @@ Public Class LogarithmicScale
             ' In log mode the step grows tenfold at each decade, giving nine lines per decade.
             ' With minY 0.01 the values are 0.01, 0.02 … 0.1, then 0.2 … 1, then 2 … 10.
             If Me.IsInteger(NextKiRounded) AndAlso Not Me.NonLogScale Then
-                step1 = step1 * 10
+                gridStep = gridStep * 10
             End If
-        Loop Until Ki > Me.maxY OrElse step1 <= 0
+        Loop Until Ki > Me.maxY OrElse gridStep <= 0
 
         If Me.NonLogScale Then
-            step1 = Me.NonLogScalesStepX
+            gridStep = Me.NonLogScalesStepX
         Else
             ' The X decade starts from minX's exponent: minX 1 gives a first step of 1.
-            step1 = 10 ^ Math.Floor(Math.Log10(Me.minX))
+            gridStep = 10 ^ Math.Floor(Math.Log10(Me.minX))
         End If
         If Me.NonLogScale Then
             Ki = Me.minX - Math.Floor(Me.minX)
@@ -609,9 +609,9 @@ Public Class LogarithmicScale
             End If
             If Me.IsInteger(KiRounded) Then
 
-                Dim step2 As Double = TextHeightX * 2 / 3
+                Dim tickLength As Double = TextHeightX * 2 / 3
                 Dim line As New vdLine(Document, X1, X2)
-                line.StartPoint.y -= 1 * step2
+                line.StartPoint.y -= 1 * tickLength
 
                 line.MatchProperties(Me, Document)
                 line.Label = "p"
@@ -626,11 +626,11 @@ Public Class LogarithmicScale
                 Dim lineText As vdText
                 ' Values above 10000 use power notation even in Number style.
                 If Me.AxesStyle = EnumAxesStyle.Power OrElse Ki > 10000 Then
-                    lineNumber = New vdText(Me.Document, 10, New gPoint(X1.x + 0.5 * step2, X1.y - 3.5 * step2), Me.TextHeightY)
+                    lineNumber = New vdText(Me.Document, 10, New gPoint(X1.x + 0.5 * tickLength, X1.y - 3.5 * tickLength), Me.TextHeightY)
                     If Me.NonLogScale Then
-                        lineText = New vdText(Me.Document, Math.Round(Ki), New gPoint(X1.x + 1 * step2, X1.y - 2.5 * step2), Me.TextHeightY * 2 / 3)
+                        lineText = New vdText(Me.Document, Math.Round(Ki), New gPoint(X1.x + 1 * tickLength, X1.y - 2.5 * tickLength), Me.TextHeightY * 2 / 3)
                     Else
-                        lineText = New vdText(Me.Document, Math.Round(Math.Log(Ki, 10)), New gPoint(X1.x + 1 * step2, X1.y - 2.5 * step2), Me.TextHeightY * 2 / 3)
+                        lineText = New vdText(Me.Document, Math.Round(Math.Log(Ki, 10)), New gPoint(X1.x + 1 * tickLength, X1.y - 2.5 * tickLength), Me.TextHeightY * 2 / 3)
                     End If
                 Else
                     Dim adjust As Double = 0
@@ -639,7 +639,7 @@ Public Class LogarithmicScale
                     If Math.Round(Ki, 2) = 100 Then adjust = 0.5
                     If Math.Round(Ki, 2) = 1000 Then adjust = 1
                     If Math.Round(Ki, 2) = 10000 Then adjust = 2
-                    lineNumber = New vdText(Me.Document, Math.Round(Ki, 2), New gPoint(X1.x + 0.5 * step2 + adjust, X1.y - 3.5 * step2), Me.TextHeightY)
+                    lineNumber = New vdText(Me.Document, Math.Round(Ki, 2), New gPoint(X1.x + 0.5 * tickLength + adjust, X1.y - 3.5 * tickLength), Me.TextHeightY)
                 End If
                 lineNumber.HorJustify = VdConstHorJust.VdTextHorRight
                 lineNumber.PenColor = Me.TextColor
@@ -665,7 +665,7 @@ Public Class LogarithmicScale
             End If
 
 
-            Ki = Ki + step1
+            Ki = Ki + gridStep
 
             Dim NextKiRounded As Object
             If Me.NonLogScale Then
@@ -675,9 +675,9 @@ Public Class LogarithmicScale
             End If
 
             If Me.IsInteger(NextKiRounded) AndAlso Not Me.NonLogScale Then
-                step1 = step1 * 10
+                gridStep = gridStep * 10
             End If
-        Loop Until Ki > Me.maxX OrElse step1 <= 0
+        Loop Until Ki > Me.maxX OrElse gridStep <= 0
 
         If Me.LabelX IsNot Nothing AndAlso Me.LabelX.Length > 0 Then
             ' Centred under the X axis, eight two-thirds text heights below it.
@@ -791,7 +791,7 @@ Public Class LogarithmicScale
 
     Public ReadOnly Property TextHeightX() As Double
         Get
-            ' 1.5% of width: width 100 gives 1.5, and two-thirds of that (1) is the step2
+            ' 1.5% of width: width 100 gives 1.5, and two-thirds of that (1) is the tickLength
             ' spacing unit for labels.
             Return 1.5 * Me.width / 100
         End Get
