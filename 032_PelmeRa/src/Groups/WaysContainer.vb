@@ -180,23 +180,23 @@ Namespace Groups
         '
 
         Public Overrides Sub RemoveAt(idx As UInteger)
-            Dim obj As Object
+            Dim removedItem As Object
             Try
-                obj = Me._store(idx)
+                removedItem = Me._store(idx)
                 Me._modules(idx) = Nothing
                 Me._store(idx) = Nothing
                 ' The slot's own flag is cleared even when it was empty. The two trailing flags of
                 ' a three-phase circuit are cleared only when a circuit was present.
                 Me._occupied(idx) = False
-                _raise_remove(idx, obj)
-                If obj IsNot Nothing Then
-                    _remove_occupied(idx, obj.Phase)
+                _raise_remove(idx, removedItem)
+                If removedItem IsNot Nothing Then
+                    _remove_occupied(idx, removedItem.Phase)
                 End If
             Catch ex As Exception
                 Throw ex
             End Try
             ' The count drops only when a circuit was actually removed.
-            If obj IsNot Nothing Then
+            If removedItem IsNot Nothing Then
                 If Me._count Then Me._count -= 1
             End If
         End Sub
