@@ -222,9 +222,9 @@ Namespace Groups
             If index = -1 Then
             Else
                 ' The object is read before removal so the remove event can still carry it.
-                Dim obj As T = _container._store(index)
+                Dim removedItem As T = _container._store(index)
                 _container.RemoveAt(index)
-                _raise_remove(index, obj, _container)
+                _raise_remove(index, removedItem, _container)
             End If
         End Sub
 
