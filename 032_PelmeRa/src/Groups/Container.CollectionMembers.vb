@@ -175,12 +175,12 @@ Namespace Groups
         Public Overrides Sub _reset_coords(Optional ByVal index As UInt32 = 0, Optional ByVal top As Object = Nothing)
             'index is the index from which we begin the reseting proccess.
             'Reseting procces is the process of ordering the coords array of all the circuits that 
-            Dim _var, n As Integer
+            Dim _last_index, n As Integer
             n = 0                    'Parametric for end.
             If top IsNot Nothing Then
-                _var = CInt(top)
+                _last_index = CInt(top)
             Else
-                _var = _store.Length - 1
+                _last_index = _store.Length - 1
             End If
 
             'Reset the _coords of this _group.
@@ -190,7 +190,7 @@ Namespace Groups
             Dim new_coord As IntRef()
             ' top is an inclusive upper index that defaults to the last slot. n is 0, so each
             ' circuit's last coord becomes its slot index. Example: a circuit in slot 4 gets 4.
-            For i As Integer = CInt(index) To _var
+            For i As Integer = CInt(index) To _last_index
                 circuit = TryCast(_store(i), CircuitOM)
                 If circuit IsNot Nothing Then
                     group = TryCast(circuit, GroupOM)
