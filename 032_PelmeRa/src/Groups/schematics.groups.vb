@@ -63,20 +63,20 @@ Namespace Groups
 #Region "Remove Switch Board"
 
         Protected Sub _RemoveSwitchboard(ByVal index As UInt32, Optional ByVal _treat_orderings As Boolean = True) Implements GroupOM._RemoveSwitchboard
-            Dim o1 As LayoutOM
+            Dim removedBoard As LayoutOM
             _check_undo()
-            o1 = Me.ManagedSwitchboards.Item(index)
+            removedBoard = Me.ManagedSwitchboards.Item(index)
 
             ' An empty slot leaves the collection untouched and the post hook is not run.
-            If o1 Is Nothing Then Exit Sub
-            Me._remove_from_group(o1.vdGroup)
+            If removedBoard Is Nothing Then Exit Sub
+            Me._remove_from_group(removedBoard.vdGroup)
 
             Me.ManagedSwitchboards.RemoveAt(index)
             ' With _treat_orderings False, groups below the removed board stay in the root
             ' container.
             If _treat_orderings Then
                 Dim ro As RootContainer = _obtain_root_container()
-                If ro IsNot Nothing Then ro._remove_group_all_below(o1)
+                If ro IsNot Nothing Then ro._remove_group_all_below(removedBoard)
             End If
             If Not DisablePostAddRemoveSwitchboardOperation Then Me._post_add_remove_switchboard_op()
 
