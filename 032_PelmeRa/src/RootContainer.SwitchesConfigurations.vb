@@ -203,8 +203,8 @@ Partial Public Class RootContainer
                 End If
             End If
         End If
-        For Each item2 As ElectricalOMCommon.Tree.TreeNode In t.Nodes
-            _add_configuration_from_tree(item2, visited, _new_configuration)
+        For Each childTreeNode As ElectricalOMCommon.Tree.TreeNode In t.Nodes
+            _add_configuration_from_tree(childTreeNode, visited, _new_configuration)
         Next
 
     End Sub
