@@ -423,13 +423,13 @@ Partial Public Class SchematicsControl
                 Else
                     desc &= "Redo "
                 End If
-                Dim objx As UndoRedo.UndoGroup = TryCast(propObject, UndoRedo.UndoGroup)
-                If objx Is Nothing = False Then
-                    desc &= objx.Description
+                Dim groupedUndo As UndoRedo.UndoGroup = TryCast(propObject, UndoRedo.UndoGroup)
+                If groupedUndo Is Nothing = False Then
+                    desc &= groupedUndo.Description
                     ' An undo group described exactly as "Grid enabled" toggles the grid check
                     ' on _main. _main is typed Object, so panGrid is bound late and must exist
                     ' on whatever object is assigned.
-                    If objx.Description = "Grid enabled" Then
+                    If groupedUndo.Description = "Grid enabled" Then
                         _main.panGrid.Checked = Not _main.panGrid.Checked
                     End If
                 Else
