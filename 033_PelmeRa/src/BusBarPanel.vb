@@ -189,22 +189,22 @@ Imports System.Drawing.Drawing2D
         _busbar_skeleton.Update()
         _panel_left.Update()
         _panel_right.Update()
-        Dim _bbspbb As Box = _busbar_skeleton.BoundingBox
-        Dim _min As gPoint = _bbspbb.Min
-        Dim _max As gPoint = _bbspbb.Max
-        Dim _plbb = _panel_left.BoxForPlacement
-        Dim _prbb = _panel_right.BoxForPlacement
-        Dim _spmp As gPoint = _bbspbb.MidPoint
-        Dim _plmp = _plbb.MidPoint
-        Dim _prmp = _prbb.MidPoint
-        Dim _target As New gPoint With {.x = _min.x, .y = _spmp.y}
-        _target.x -= _panel_padding + _plbb.Width / 2
-        Dim _displacement = _target - _plmp
+        Dim _skeleton_box As Box = _busbar_skeleton.BoundingBox
+        Dim _min As gPoint = _skeleton_box.Min
+        Dim _max As gPoint = _skeleton_box.Max
+        Dim _left_box = _panel_left.BoxForPlacement
+        Dim _right_box = _panel_right.BoxForPlacement
+        Dim _skeleton_mid As gPoint = _skeleton_box.MidPoint
+        Dim _left_mid = _left_box.MidPoint
+        Dim _right_mid = _right_box.MidPoint
+        Dim _target As New gPoint With {.x = _min.x, .y = _skeleton_mid.y}
+        _target.x -= _panel_padding + _left_box.Width / 2
+        Dim _displacement = _target - _left_mid
         _panel_left.Origin += _displacement
         _panel_left.Update()
         _target.x = _max.x
-        _target.x += _panel_padding + _prbb.Width / 2
-        _displacement = _target - _prmp
+        _target.x += _panel_padding + _right_box.Width / 2
+        _displacement = _target - _right_mid
         _panel_right.Origin += _displacement
         _panel_right.Update()
     End Sub
