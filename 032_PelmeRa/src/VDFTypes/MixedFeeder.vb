@@ -701,19 +701,19 @@ Namespace VDFTypes
                         If db.type = Tree.TreeNode.EnumTreeNodeType.element_data OrElse db.IsSplitPhase Then
                             'Only for rcd's Phases should be avoided
                             Try 'this try catch is so that if something goes wrong with index it only affects the centering of ph ph label
-                                Dim _index_TEMP As Int32 = i
+                                Dim _global_index As Int32 = i
                                 If TypeOf Me.ref.Group Is LeveledOM AndAlso TypeOf Me Is LowerLeveledFeeder Then
-                                    _index_TEMP = CType(Me.ref.Group, LeveledOM)._fetch_index_global(CType(Me, LowerLeveledFeeder), i)
+                                    _global_index = CType(Me.ref.Group, LeveledOM)._fetch_index_global(CType(Me, LowerLeveledFeeder), i)
                                 ElseIf _pair AndAlso _side = FeederSide.Two Then
-                                    _index_TEMP = i + _number_ways
+                                    _global_index = i + _number_ways
                                 End If
                                 ' When the circuit on this way is phase-to-phase and the next slot
                                 ' is empty, the next way's label is replaced by a neutral label
                                 ' that carries over visibility, colour and text.
-                                If _ms.Circuits.ActualStore.Length > _index_TEMP + 1 _
-                                    AndAlso _ms.Circuits.ActualStore(_index_TEMP) IsNot Nothing _
-                                    AndAlso _ms.Circuits.ActualStore(_index_TEMP + 1) Is Nothing _
-                                    AndAlso CType(_ms.Circuits.ActualStore(_index_TEMP).TreeNode, DistributionBoard).IsPhPh _
+                                If _ms.Circuits.ActualStore.Length > _global_index + 1 _
+                                    AndAlso _ms.Circuits.ActualStore(_global_index) IsNot Nothing _
+                                    AndAlso _ms.Circuits.ActualStore(_global_index + 1) Is Nothing _
+                                    AndAlso CType(_ms.Circuits.ActualStore(_global_index).TreeNode, DistributionBoard).IsPhPh _
                                     AndAlso Me.Ways(_side).shapes.Count > i + 1 Then
 
                                     Dim previous_vd_label As LabelRectangle = CType(Me.Ways(_side).shapes(i + 1), LabelRectangle)
@@ -747,7 +747,7 @@ Namespace VDFTypes
                         End If
 
                         If ref IsNot Nothing Then
-                            Dim _index_TEMP As Int32 = i
+                            Dim _global_index As Int32 = i
 
                             ' A three-phase circuit on a way starts a count in
                             ' _start_index_multiplier. The empty ways after it set the multiplier
@@ -757,12 +757,12 @@ Namespace VDFTypes
                             If _small_three_phase Then
 
                                 If TypeOf Me.ref.Group Is LeveledOM AndAlso TypeOf Me Is LowerLeveledFeeder Then
-                                    _index_TEMP = CType(Me.ref.Group, LeveledOM)._fetch_index_global(CType(Me, LowerLeveledFeeder), i)
+                                    _global_index = CType(Me.ref.Group, LeveledOM)._fetch_index_global(CType(Me, LowerLeveledFeeder), i)
                                 End If
 
-                                If _ms._circuit(_index_TEMP) IsNot Nothing Then
+                                If _ms._circuit(_global_index) IsNot Nothing Then
 
-                                    If _ms._circuit(_index_TEMP).Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
+                                    If _ms._circuit(_global_index).Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
                                         Dim _allow_multiplier As Boolean = True
 
                                         If _pair Then
@@ -843,15 +843,15 @@ Namespace VDFTypes
                     If _db.kind < 100 AndAlso Not _db.isSwitchboard Then
                         For j = 0 To _number_ways - 1
                             If _ms._circuit(j) Is Nothing AndAlso _breadths(j) > 0 Then 'if this feeder without an extension is already occupying the spot it means we removed it from container not because feeder is not served but because it is single phase and there is a connection on second feeder
-                                Dim _index_TEMP As Int32 = _ms._find_node_index_from_real_index(j, Nothing)
+                                Dim _node_index As Int32 = _ms._find_node_index_from_real_index(j, Nothing)
 
                                 ' Only a spare occupied by a three-phase switchboard folds the two
                                 ' following ways. For a pair, the side Two circuit must also be
                                 ' three-phase.
-                                If _db.Nodes.Count > _index_TEMP _
-                                    AndAlso _db.Nodes.Item(_index_TEMP).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare _
-                                    AndAlso CType(_db.Nodes.Item(_index_TEMP), ElectricalOMCommon.spare).OccupiedBySwitchboard _
-                                    AndAlso CType(CType(_db.Nodes.Item(_index_TEMP), ElectricalOMCommon.spare).Switchboard, SwitchBoardOM).Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
+                                If _db.Nodes.Count > _node_index _
+                                    AndAlso _db.Nodes.Item(_node_index).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare _
+                                    AndAlso CType(_db.Nodes.Item(_node_index), ElectricalOMCommon.spare).OccupiedBySwitchboard _
+                                    AndAlso CType(CType(_db.Nodes.Item(_node_index), ElectricalOMCommon.spare).Switchboard, SwitchBoardOM).Phase = ElectricalOMCommon.Elements.Phase.L1L2L3 Then
 
                                     Dim _allow_multiplier As Boolean = True
 
