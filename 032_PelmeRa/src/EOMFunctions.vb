@@ -19,18 +19,18 @@ Public Sub FixDBWaysEnd(db As ElectricalOMCommon.db, Optional from_revit As Bool
         If db.isSwitchboard = False AndAlso
             db.BusBarTrunkingSection = False AndAlso
             db.BusBarTrunkingSystem = False AndAlso
-            db.type = 3 AndAlso db.Nodes.Count > 0 Then
+            db.type = Electrical.TypeMeasurement.ThreeP AndAlso db.Nodes.Count > 0 Then
             Dim last_way = CType(db.Nodes(db.Nodes.Count - 1), element)
             ' Completes the Sienna, Black, Gray cycle on type 3 boards. Example: last way 7 Sienna
             ' gets spares 8 Black and 9 Gray.
-            If last_way.type = 1 AndAlso last_way.Color = Drawing.Color.Black Then
+            If last_way.type = Electrical.TypeMeasurement.SingleP AndAlso last_way.Color = Drawing.Color.Black Then
                 Dim last_spare As New spare
                 last_spare._color = Drawing.Color.Gray
                 last_spare.next_way = last_way.next_way + 1
                 db.Nodes.Insert(db.Nodes.Count, last_spare)
                 last_spare.RefreshNote(False)
                 element.SetNodeText(last_spare, False, Nothing, False)
-            ElseIf last_way.type = 1 AndAlso last_way.Color = Drawing.Color.Sienna Then
+            ElseIf last_way.type = Electrical.TypeMeasurement.SingleP AndAlso last_way.Color = Drawing.Color.Sienna Then
                 Dim last_spare As New spare
                 last_spare._color = Drawing.Color.Black
                 last_spare.next_way = last_way.next_way + 1
@@ -47,7 +47,7 @@ Public Sub FixDBWaysEnd(db As ElectricalOMCommon.db, Optional from_revit As Bool
         Else
             'we need to add spares in the situation that revit sent
             If from_revit AndAlso
-               db.type = 1 AndAlso
+               db.type = Electrical.TypeMeasurement.SingleP AndAlso
                db.isSwitchboard = False AndAlso
                db.BusBarTrunkingSection = False AndAlso
                db.BusBarTrunkingSystem = False AndAlso
@@ -72,7 +72,7 @@ Public Sub FixDbColors(db As ElectricalOMCommon.db, Optional no_removal As Boole
     If db.isSwitchboard = True Then Exit Sub
     Dim next_way As Double = 0
     Dim next_color As Drawing.Color
-    If db.type = 1 Then next_color = db.Color Else next_color = Drawing.Color.Sienna
+    If db.type = Electrical.TypeMeasurement.SingleP Then next_color = db.Color Else next_color = Drawing.Color.Sienna
     Dim _spare_to_remove As New List(Of spare)
     For Each [single] As element In db.Nodes
         ' Each node adds its type over its parent's type. The 0.1 absorbs rounding: three thirds
@@ -81,18 +81,18 @@ Public Sub FixDbColors(db As ElectricalOMCommon.db, Optional no_removal As Boole
         [single].next_way = Math.Ceiling(next_way - 0.1)
         ' A type 3 node snaps the running total to its own whole way, so no fraction carries past
         ' it.
-        If [single].type = 3 Then
+        If [single].type = Electrical.TypeMeasurement.ThreeP Then
             next_way = [single].next_way
         End If
-        If [single].type = 3 Then
+        If [single].type = Electrical.TypeMeasurement.ThreeP Then
             If [single].Color <> Drawing.Color.White Then
                 [single].Color = Drawing.Color.White
             End If
-        ElseIf [single].type <> 3 Then
+        ElseIf [single].type <> Electrical.TypeMeasurement.ThreeP Then
             If [single].Color <> next_color Then [single].Color = next_color
             ' Only type 3 boards cycle colours, one step per non-type-3 node. Type 1 boards keep
             ' db.Color and others keep Sienna.
-            If db.type = 3 Then
+            If db.type = Electrical.TypeMeasurement.ThreeP Then
                 If next_color = Drawing.Color.Sienna Then
                     next_color = Drawing.Color.Black
                 ElseIf next_color = Drawing.Color.Black Then

@@ -186,7 +186,7 @@ Partial Public Class RootContainer : Implements System.Runtime.Serialization.ISe
             'create new circuit
             _new_circuit = New Layouts.SingleSource(_new_supply.SupplySymbolName, Layouts.Algo._bottom)
             ' Type 3 makes a three-phase circuit. Other types keep the default phase.
-            If type = 3 Then
+            If type = Electrical.TypeMeasurement.ThreeP Then
                 _new_circuit.Phase = ElectricalOMCommon.Elements.Phase.L1L2L3
             End If
             _new_circuit.TreeNode = _new_supply

@@ -112,12 +112,12 @@ Partial Public Class RootContainer
                         ' The first spare keeps the element's own colour only when its type is
                         ' 1; otherwise it is Sienna.
                         Dim _new_spare As New ElectricalOMCommon.spare With {
-                            .__color = If(_el.type = 1, _el.Color, Color.Sienna)
+                            .__color = If(_el.type = Electrical.TypeMeasurement.SingleP, _el.Color, Color.Sienna)
                         }
                         dbb.Nodes.Insert(_index, _new_spare)
                         ' A type 3 element is replaced by three spares at index, index+1 and
                         ' index+2, so every node after it moves down by two.
-                        If _el.type = 3 Then
+                        If _el.type = Electrical.TypeMeasurement.ThreeP Then
                             _new_spare = New ElectricalOMCommon.spare With {
                                 .__color = Color.Black
                             }

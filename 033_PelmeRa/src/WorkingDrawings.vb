@@ -1191,7 +1191,7 @@ Public Class WorkingDrawings
         ' Unless Phase_Continue is set, a three-phase board starts at Sienna instead of the board
         ' colour. With Earth_End, its RCDs are held back and drawn at the end of each phase pass.
         If Not BVData.Item("Phase_Continue") Then
-            If db.type = 3 Then
+            If db.type = Electrical.TypeMeasurement.ThreeP Then
                 colornum = Color.Sienna
                 If BVData.Item("Earth_End") Then
                     lastphase = True
@@ -1225,7 +1225,7 @@ Public Class WorkingDrawings
                     ' not continued, and the element matches the current phase colour or is itself
                     ' three-phase) or Phase_Continue or single-phase board". On a single-phase
                     ' board, or with Phase_Continue, every element passes on the first walk.
-                    If (Not BVData.Item("Phase_Continue") And (colornum = element.Color Or element.type = 3)) And db.type = 3 Or BVData.Item("Phase_Continue") Or db.type = 1 Then
+                    If (Not BVData.Item("Phase_Continue") And (colornum = element.Color Or element.type = Electrical.TypeMeasurement.ThreeP)) And db.type = Electrical.TypeMeasurement.ThreeP Or BVData.Item("Phase_Continue") Or db.type = Electrical.TypeMeasurement.SingleP Then
 
 
                         ' Each element adds its share of the board's phases as a Double. For
@@ -1234,7 +1234,7 @@ Public Class WorkingDrawings
                         maxNumOnDown += element.type / db.type
                         _list_of_tree_node_drawn.Add(_item)
 
-                        If Not BVData.Item("Phase_Continue") And (colornum = element.Color Or element.type = 3) And db.type = 3 Then
+                        If Not BVData.Item("Phase_Continue") And (colornum = element.Color Or element.type = Electrical.TypeMeasurement.ThreeP) And db.type = Electrical.TypeMeasurement.ThreeP Then
                             If element.use_rcd Then
                                 _list_of_rcd_dbs.Add(element)
                             End If
@@ -1337,7 +1337,7 @@ Public Class WorkingDrawings
                     If ((Not isLastSpare(spare)) And (Not BVData.Item("DrawLastSpaces"))) Or (BVData.Item("DrawLastSpaces")) Then
                         ' A spare is filtered by phase colour the same way as an element, except
                         ' that there is no three-phase exception.
-                        If (Not BVData.Item("Phase_Continue") And colornum = spare.Color) And db.type = 3 Or BVData.Item("Phase_Continue") Or db.type = 1 Then
+                        If (Not BVData.Item("Phase_Continue") And colornum = spare.Color) And db.type = Electrical.TypeMeasurement.ThreeP Or BVData.Item("Phase_Continue") Or db.type = Electrical.TypeMeasurement.SingleP Then
                             Call UpdatePosition(num, numOnCurrentRail, 1, db.kind, ModuleType.Spare)
                             Call DrawSpare(num, numOnCurrentRail, start_x, start_y)
                             start_x += Direction * (1 * modWidth + 1)
@@ -1354,7 +1354,7 @@ Public Class WorkingDrawings
             ' final one.
             If _item_index = db.Nodes.Count - 1 Then
 
-                If BVData.Item("Phase_Continue") = False And db.type = 3 Then
+                If BVData.Item("Phase_Continue") = False And db.type = Electrical.TypeMeasurement.ThreeP Then
                     If colornum = Color.White Then
                         colornum = Color.Sienna
                         _item_index = 0

@@ -201,14 +201,14 @@ Namespace Elements
 
     Friend Class PhaseFunction
         Public Shared Sub ChangeOfPhaseForSwitchboardHandler(_circuit As CircuitOM, _group As LayoutOM, _element As element, _root_container As RootContainer)
-            If TryCast(_group, SwitchBoardOM) Is Nothing Or _element.type = 3 Then Return
+            If TryCast(_group, SwitchBoardOM) Is Nothing Or _element.type = Electrical.TypeMeasurement.ThreeP Then Return
             If _root_container Is Nothing Then Return
             ' Recorded before any way or phase is changed.
             _group._check_undo()
             Dim _index As Integer = _group._index_of_incl(_circuit)
             If _index = -1 Then Return
             'lettura fasi
-            If _element.Parent.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.TreeNode AndAlso CType(_element.Parent, DistributionBoard).type = 3 AndAlso CType(_element.Parent, DistributionBoard).isSwitchboard Then
+            If _element.Parent.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.TreeNode AndAlso CType(_element.Parent, DistributionBoard).type = Electrical.TypeMeasurement.ThreeP AndAlso CType(_element.Parent, DistributionBoard).isSwitchboard Then
                 Dim _v As Double = 0
                 ' Each child adds its type divided by its parent's type, and its way is the
                 ' ceiling of that running total less 0.1. With parent type 3 and type-1 children,
@@ -218,15 +218,15 @@ Namespace Elements
                     _v += _child.type / CType(_child.Parent, element).type
                     _child.next_way = CInt(System.Math.Ceiling(_v - 0.1))
 
-                    If _child.type = 3 Then
+                    If _child.type = Electrical.TypeMeasurement.ThreeP Then
                         ' A type-3 child resets the total to its whole way, dropping any partial
                         ' fraction.
                         _v = _child.next_way
                     Else
                         'aggiunto che il tipo precedente non possa essere 3 perche' in quel caso va aumentato di 1 per la fase
-                        If CType(_element.Parent, DistributionBoard).type = 3 AndAlso _child.Index > 0 Then
+                        If CType(_element.Parent, DistributionBoard).type = Electrical.TypeMeasurement.ThreeP AndAlso _child.Index > 0 Then
                             Dim _child_prev As element = CType(_child.Parent.Nodes.Item(_child.Index - 1), element)
-                            If _child_prev.type = 1 Then
+                            If _child_prev.type = Electrical.TypeMeasurement.SingleP Then
                                 If Electrical2OMeditionFunctions.IncreaseNextWayCheck(_child_prev, _child, CInt(System.Math.Ceiling(_v - 0.1))) Then
                                     ' Adding 2/3 keeps the total in step with the extra way given
                                     ' to this child.

@@ -517,7 +517,7 @@ Namespace Groups
                 ' A type 3 node spans up to three consecutive ways (idx, idx + 1, idx + 2), and
                 ' the label joins their custom labels; any Nothing label gives Nothing for the
                 ' whole node.
-                If node.type = 3 Then
+                If node.type = Electrical.TypeMeasurement.ThreeP Then
                     Dim _way_from_value, _way_to_value As String
                     _way_from_value = "" : _way_to_value = ""
                     Dim _way_three_phases_value As String = ""

@@ -286,7 +286,7 @@ Namespace VDFTypes
                         'make visible if we are the
                         'first object to be drawn from the SwitchBoardOM
                         If Not _c.Group._acting_extension Then
-                            If TypeOf _c.TreeNode Is element AndAlso CType(_c.TreeNode, element).type <> 3 Then
+                            If TypeOf _c.TreeNode Is element AndAlso CType(_c.TreeNode, element).type <> Electrical.TypeMeasurement.ThreeP Then
                                 _dw = 4
                                 Dim _make_vis As Boolean = True
                                 Dim _sb As SwitchBoardOM = TryCast(_c.TreeNode.Tag, SwitchBoardOM)

@@ -174,13 +174,13 @@ Namespace VDFTypes
                     ' The 0.1 margin stops rounding error from pushing a whole number up. Sums of
                     ' 1/3, 2/3 and 1 all give way 1, and 4/3 gives way 2.
                     e.next_way = Math.Ceiling(_preceeding_ways - 0.1)
-                    If e.type = 3 Then
+                    If e.type = Electrical.TypeMeasurement.ThreeP Then
                         ' A three-pole way resets the running total to a whole way.
                         _preceeding_ways = e.next_way
-                    ElseIf _switchb.type = 3 AndAlso e.Index > 0 AndAlso e.Parent IsNot Nothing Then
+                    ElseIf _switchb.type = Electrical.TypeMeasurement.ThreeP AndAlso e.Index > 0 AndAlso e.Parent IsNot Nothing Then
                         'check state of previous
                         Dim _previous_cb = CType(e.Parent.Nodes(e.Index - 1), element)
-                        If _previous_cb.type = 1 AndAlso Electrical2OMeditionFunctions.IncreaseNextWayCheck(_previous_cb, e, Math.Ceiling(_preceeding_ways - 0.1)) Then
+                        If _previous_cb.type = Electrical.TypeMeasurement.SingleP AndAlso Electrical2OMeditionFunctions.IncreaseNextWayCheck(_previous_cb, e, Math.Ceiling(_preceeding_ways - 0.1)) Then
                             ' This sets the total to n + 1/3, so e counts as the first pole of the
                             ' next way.
                             _preceeding_ways = Math.Ceiling(_preceeding_ways - 0.1) + 1 - 4 / 6

@@ -1274,7 +1274,7 @@ Namespace VDFTypes
                                 End Try
                             End If
                             If _add_way Then
-                                Dim _mode As Boolean = If(_db.type = 1, False, True)
+                                Dim _mode As Boolean = If(_db.type = Electrical.TypeMeasurement.SingleP, False, True)
                                 _label_start = CType(_treenode.TreeNode, ElectricalOMCommon.element).getWayPosition(_mode, False)
                                 _label_start = vbCrLf + "Way: " + _label_start
                             Else
