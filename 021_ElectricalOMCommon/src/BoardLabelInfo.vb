@@ -335,10 +335,10 @@ Public Class BoardLabelInfo
 
         ' Inverter loads get no label at all.
         If (d.InverterLoad) Then Return ""
-        ' D1 keeps the board passed in, so rated kA, voltage drop limit, classification, IP
+        ' originalBoard keeps the board passed in, so rated kA, voltage drop limit, classification, IP
         ' rating, mounting, location and the arc-flash check stay with this board even when d is
         ' replaced below.
-        Dim D1 As db = d
+        Dim originalBoard As db = d
         ' When this board and its DB parent are both coupled nodes under a DB grandparent, and a
         ' coupled load source exists, the load and current figures may come from that source
         ' instead.
@@ -364,163 +364,163 @@ Public Class BoardLabelInfo
 
         ' Items always appear in the order of the blocks below, whatever order the settings list
         ' them in.
-        Dim D2 As String = ""
+        Dim labelText As String = ""
         Dim ar As String = ""
 
         If ConnectedkW Then
-            D2 = D2 & ar & Abbreviations("ConnectedkW") & ": " & d.getTotalkWatts_Connected(1).ToString("F2") & "kW"
+            labelText = labelText & ar & Abbreviations("ConnectedkW") & ": " & d.getTotalkWatts_Connected(1).ToString("F2") & "kW"
         End If
         If DiversifiedkW Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("DiversifiedkW") & ": " & d.getTotalkWatts_DF(1).ToString("F2") & "kW"
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("DiversifiedkW") & ": " & d.getTotalkWatts_DF(1).ToString("F2") & "kW"
         End If
         If Me.ConnectedOverDiversifiedPerc Then
-            checkLine(D2)
+            checkLine(labelText)
             ' Demand factor is diversified over connected load as a rounded percent, e.g. 40 kW
             ' over 50 kW gives 80%. A zero or negative connected load shows 100% instead of
             ' dividing by zero.
             If (d.getTotalkWatts_Connected(1) > 0) Then
-                D2 = D2 & ar & Me.Abbreviations("ConnectedOverDiversifiedPerc") & ": " & Math.Round(100 * (d.getTotalkWatts_DF(1) / d.getTotalkWatts_Connected(1))) & "%"
+                labelText = labelText & ar & Me.Abbreviations("ConnectedOverDiversifiedPerc") & ": " & Math.Round(100 * (d.getTotalkWatts_DF(1) / d.getTotalkWatts_Connected(1))) & "%"
             Else
-                D2 = D2 & ar & Me.Abbreviations("ConnectedOverDiversifiedPerc") & ": 100" & "%"
+                labelText = labelText & ar & Me.Abbreviations("ConnectedOverDiversifiedPerc") & ": 100" & "%"
             End If
 
         End If
         If PF Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("PF") & ": " & d.PF_REPORT.ToString("F2")
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("PF") & ": " & d.PF_REPORT.ToString("F2")
         End If
         If kVA Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("kVA") & ": " & d.getTotalkVA(1).ToString("F2") & "kVA"
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("kVA") & ": " & d.getTotalkVA(1).ToString("F2") & "kVA"
         End If
         If kVAr Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("kVAr") & ": " & d.getTotalkVAR(1).ToString("F2") & "kVAr"
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("kVAr") & ": " & d.getTotalkVAR(1).ToString("F2") & "kVAr"
         End If
         If (Harmonics) Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("Harmonics") & ": " & Math.Round(d.Harmonic_total_per) & "%"
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("Harmonics") & ": " & Math.Round(d.Harmonic_total_per) & "%"
         End If
 
         If DesignA Then
-            checkLine(D2)
+            checkLine(labelText)
 
-            D2 = D2 & ar & Abbreviations("DesignA") & ": " & d.InfoIbDB
+            labelText = labelText & ar & Abbreviations("DesignA") & ": " & d.InfoIbDB
 
         End If
 
         If Me.DesignAPerPhase Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("DesignAPerPhase") & " L1:" & d.InfoDesignLoad_L1 & " L2:" & d.InfoDesignLoad_L2 & " L3:" & d.InfoDesignLoad_L3
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("DesignAPerPhase") & " L1:" & d.InfoDesignLoad_L1 & " L2:" & d.InfoDesignLoad_L2 & " L3:" & d.InfoDesignLoad_L3
         End If
 
         If RatedAmps Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("RatedAmps") & ": " & d.BoardRating & "A"
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("RatedAmps") & ": " & d.BoardRating & "A"
         End If
         If MaxIscLimited Then
-            checkLine(D2)
+            checkLine(labelText)
             ' Prospective and limited fault currents are compared at two decimals. When they are
             ' equal only one value is shown, otherwise both as "x kA/Limited: y kA". Currents are
             ' in amps and divided by 1000, e.g. 12500 becomes 12.5.
             If (Math.Round(d.maxIscNonLimited, 2) = Math.Round(d.LimitedFaults_IscMax, 2)) Then
-                D2 = D2 & ar & Abbreviations("MaxIscLimited") & ": " & MyRound(d.LimitedFaults_IscMax / 1000, 2) & "kA"
+                labelText = labelText & ar & Abbreviations("MaxIscLimited") & ": " & MyRound(d.LimitedFaults_IscMax / 1000, 2) & "kA"
             Else
-                D2 = D2 & ar & Abbreviations("MaxIscLimited") & ": " & MyRound(d.maxIscNonLimited / 1000, 2) & "kA" & "/Limited: " &
+                labelText = labelText & ar & Abbreviations("MaxIscLimited") & ": " & MyRound(d.maxIscNonLimited / 1000, 2) & "kA" & "/Limited: " &
                     MyRound(d.LimitedFaults_IscMax / 1000, 2) & "kA"
             End If
         End If
         If RatedkA Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("RatedkA") & ": " & D1.BoardFaultLevel & "kA"
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("RatedkA") & ": " & originalBoard.BoardFaultLevel & "kA"
         End If
         If VoltageDrop Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("VoltageDrop") & ": " & d.VD_TOTAL_REPORT & "%"
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("VoltageDrop") & ": " & d.VD_TOTAL_REPORT & "%"
         End If
 
         If VoltageDropLimit Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("VoltageDropLimit") & ": " & D1.MaxVDBoard() & "%"
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("VoltageDropLimit") & ": " & originalBoard.MaxVDBoard() & "%"
         End If
         If Classification Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("Classification") & ": " & D1.Classification
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("Classification") & ": " & originalBoard.Classification
         End If
         If (IPRating) Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("IPRating") & ": " & D1.IPRating
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("IPRating") & ": " & originalBoard.IPRating
         End If
 
         If (Mounting) Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("Mounting") & ": " & D1.Mounting
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("Mounting") & ": " & originalBoard.Mounting
 
         End If
         If (Location) Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("Location") & ": " & D1.PremisesSettings.PremisesTypeDescription
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("Location") & ": " & originalBoard.PremisesSettings.PremisesTypeDescription
 
         End If
 
         If (Zs) Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("Zs") & ": " &
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("Zs") & ": " &
                 MyRound(d.ZsOnEarthFault, 4) & "Ω"
         End If
         If (MaxZs) Then
-            checkLine(D2)
+            checkLine(labelText)
             ' When a VSD clearing time is in effect, the maximum Zs is reported as N/A.
-            D2 = D2 & ar & Abbreviations("MaxZs") & ": " &
+            labelText = labelText & ar & Abbreviations("MaxZs") & ": " &
                 If(d.VSDClearingTimeInEffect() > 0, "N/A", MyRound(d.max_zs_for_report, 4) & "Ω")
         End If
         If (Voltage) Then
-            checkLine(D2)
+            checkLine(labelText)
             ' Type 1 boards show the phase voltage, all others the three-phase voltage.
-            D2 = D2 & ar & Abbreviations("Voltage") & ": " & MyRound(If(d.type = 1, d.VoltsPhase, d.VoltsThreePhase), 2).ToString("F2") & "V"
+            labelText = labelText & ar & Abbreviations("Voltage") & ": " & MyRound(If(d.type = 1, d.VoltsPhase, d.VoltsThreePhase), 2).ToString("F2") & "V"
         End If
         If (LoadEndVolts) Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("LoadEndVolts") & ": " & d.InfoVoltsLoadEnd
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("LoadEndVolts") & ": " & d.InfoVoltsLoadEnd
 
         End If
         If (Frequency) Then
-            checkLine(D2)
-            D2 = D2 & ar & Abbreviations("Frequency") & ": " & d.Frequency & "Hz"
+            checkLine(labelText)
+            labelText = labelText & ar & Abbreviations("Frequency") & ": " & d.Frequency & "Hz"
 
         End If
 
         ' With no arc calculation on the original board, none of the four arc-flash lines appear
         ' even when switched on.
-        If (ArcFlashEnergy OrElse ArcFault OrElse ArcWorkingDistance OrElse ArcFlashLevel) AndAlso Not (D1.ArcCalcIsolator Is Nothing) Then
+        If (ArcFlashEnergy OrElse ArcFault OrElse ArcWorkingDistance OrElse ArcFlashLevel) AndAlso Not (originalBoard.ArcCalcIsolator Is Nothing) Then
 
             ' Incident energy is worked out once and passed to cal for the level text.
-            Dim Iaeq As Double = D1.ArcCalcIsolator.Incident_Energy(Nothing)
+            Dim Iaeq As Double = originalBoard.ArcCalcIsolator.Incident_Energy(Nothing)
             If (ArcFlashLevel) Then
                 Dim newValue As String = ""
                 Dim color As System.Drawing.Color
                 Dim Warningflag As Boolean
-                D1.ArcCalcIsolator.cal(newValue, color, Iaeq, Warningflag)
-                checkLine(D2)
-                D2 = D2 & ar & Abbreviations("ArcFlashLevel") & ": " & newValue
+                originalBoard.ArcCalcIsolator.cal(newValue, color, Iaeq, Warningflag)
+                checkLine(labelText)
+                labelText = labelText & ar & Abbreviations("ArcFlashLevel") & ": " & newValue
             End If
             If (ArcFlashEnergy) Then
-                checkLine(D2)
-                D2 = D2 & ar & Abbreviations("ArcFlashEnergy") & ": " & D1.ArcCalcIsolator._schematic_e_rating & "cal/cm²"
+                checkLine(labelText)
+                labelText = labelText & ar & Abbreviations("ArcFlashEnergy") & ": " & originalBoard.ArcCalcIsolator._schematic_e_rating & "cal/cm²"
 
             End If
             If (ArcFault) Then
-                checkLine(D2)
-                D2 = D2 & ar & Abbreviations("ArcFault") & ": " & D1.ArcCalcIsolator._schematic_ia & "kA"
+                checkLine(labelText)
+                labelText = labelText & ar & Abbreviations("ArcFault") & ": " & originalBoard.ArcCalcIsolator._schematic_ia & "kA"
 
             End If
             If (ArcWorkingDistance) Then
-                checkLine(D2)
-                D2 = D2 & ar & Abbreviations("ArcWorkingDistance") & ": " & D1.ArcCalcIsolator.DistancePerson & "mm"
+                checkLine(labelText)
+                labelText = labelText & ar & Abbreviations("ArcWorkingDistance") & ": " & originalBoard.ArcCalcIsolator.DistancePerson & "mm"
             End If
         End If
 
-        Return D2
+        Return labelText
     End Function
 End Class
