@@ -156,9 +156,9 @@ Partial Public Class DeviceIn
                         Dim cc As Double
                         Dim mm As Double = Math.Max(din.Ics240, din.Icu415) * 1000
                         If min Then
-                            cc = CDbl(Math.Min(din.LetThroughPoints(i).x, din.LetThroughPoints(i).y))
+                            cc = Math.Min(din.LetThroughPoints(i).x, din.LetThroughPoints(i).y)
                         Else
-                            cc = CDbl(Math.Max(din.LetThroughPoints(i).x, din.LetThroughPoints(i).y))
+                            cc = Math.Max(din.LetThroughPoints(i).x, din.LetThroughPoints(i).y)
                         End If
                         ' A fixed current (the larger of Ics240 and Icu415, times 1000) turns I²t
                         ' into a time. For example, 1e6 A²s at 10000 A gives 1e6 / 1e8 = 0.01 s.
