@@ -23,38 +23,38 @@ Partial Public Class PDEditor
         If Not n Is Nothing Then
             If TypeOf (n.Tag) Is XElement Then
                 Dim x As XElement = n.Tag
-                Dim e2 As XElement
-                Dim ee As XElement
-                Dim xxy As XElement
+                Dim deviceElement As XElement
+                Dim maxPoint As XElement
+                Dim minPoint As XElement
                 ' For a selected family, grid x values are multiples of rating. Each point becomes
                 ' multiple * Rating, rounded to 2 decimals, so 5 × 16 A gives 80. y (time) is
                 ' copied unchanged.
                 If x.Name.LocalName = "DeviceFamely" Then
-                    For Each e2 In x.Element("Devices").Elements
-                        If e2.Element("CurveMax") Is Nothing Then e2.Add(New XElement("CurveMax"))
-                        If Not e2.Element("CurveMax") Is Nothing Then
+                    For Each deviceElement In x.Element("Devices").Elements
+                        If deviceElement.Element("CurveMax") Is Nothing Then deviceElement.Add(New XElement("CurveMax"))
+                        If Not deviceElement.Element("CurveMax") Is Nothing Then
                             ' The old points are cleared first, so the curve is replaced rather
                             ' than appended to.
-                            e2.Element("CurveMax").RemoveNodes()
+                            deviceElement.Element("CurveMax").RemoveNodes()
                             For Each row As DataGridViewRow In DataGridViewTimeAmpearsMax.Rows
                                 ' Rows with either cell empty are skipped, including the grid's
                                 ' new-row placeholder. Every target device needs a numeric Rating
                                 ' attribute for the CDbl calls.
                                 If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(1).Value Is Nothing Then
-                                    ee = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(e2.Attribute("Rating").Value)), 2)),
+                                    maxPoint = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(deviceElement.Attribute("Rating").Value)), 2)),
                                                             New XAttribute("y", row.Cells(1).Value)})
-                                    e2.Element("CurveMax").Add(ee)
+                                    deviceElement.Element("CurveMax").Add(maxPoint)
                                 End If
                             Next
                         End If
-                        If e2.Element("CurveMin") Is Nothing Then e2.Add(New XElement("CurveMin"))
-                        If Not e2.Element("CurveMin") Is Nothing Then
-                            e2.Element("CurveMin").RemoveNodes()
+                        If deviceElement.Element("CurveMin") Is Nothing Then deviceElement.Add(New XElement("CurveMin"))
+                        If Not deviceElement.Element("CurveMin") Is Nothing Then
+                            deviceElement.Element("CurveMin").RemoveNodes()
                             For Each row As DataGridViewRow In DataGridViewTimeAmpearsMin.Rows
                                 If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(1).Value Is Nothing Then
-                                    xxy = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(e2.Attribute("Rating").Value)), 2)),
+                                    minPoint = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(deviceElement.Attribute("Rating").Value)), 2)),
                                                              New XAttribute("y", row.Cells(1).Value)})
-                                    e2.Element("CurveMin").Add(xxy)
+                                    deviceElement.Element("CurveMin").Add(minPoint)
                                 End If
                             Next
                         End If
@@ -62,26 +62,26 @@ Partial Public Class PDEditor
                 ElseIf x.Name.LocalName = "DeviceIn" Then
                     ' x.Parent.Elements includes the selected device itself, which is rewritten
                     ' from the grid with a ratio of 1.
-                    For Each e2 In x.Parent.Elements
-                        If e2.Element("CurveMax") Is Nothing Then e2.Add(New XElement("CurveMax"))
-                        If Not e2.Element("CurveMax") Is Nothing Then
-                            e2.Element("CurveMax").RemoveNodes()
+                    For Each deviceElement In x.Parent.Elements
+                        If deviceElement.Element("CurveMax") Is Nothing Then deviceElement.Add(New XElement("CurveMax"))
+                        If Not deviceElement.Element("CurveMax") Is Nothing Then
+                            deviceElement.Element("CurveMax").RemoveNodes()
                             For Each row As DataGridViewRow In DataGridViewTimeAmpearsMax.Rows
                                 If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(1).Value Is Nothing Then
-                                    ee = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(e2.Attribute("Rating").Value) / CDbl(x.Attribute("Rating").Value)), 2)),
+                                    maxPoint = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(deviceElement.Attribute("Rating").Value) / CDbl(x.Attribute("Rating").Value)), 2)),
                                                             New XAttribute("y", row.Cells(1).Value)})
-                                    e2.Element("CurveMax").Add(ee)
+                                    deviceElement.Element("CurveMax").Add(maxPoint)
                                 End If
                             Next
                         End If
-                        If e2.Element("CurveMin") Is Nothing Then e2.Add(New XElement("CurveMin"))
-                        If Not e2.Element("CurveMin") Is Nothing Then
-                            e2.Element("CurveMin").RemoveNodes()
+                        If deviceElement.Element("CurveMin") Is Nothing Then deviceElement.Add(New XElement("CurveMin"))
+                        If Not deviceElement.Element("CurveMin") Is Nothing Then
+                            deviceElement.Element("CurveMin").RemoveNodes()
                             For Each row As DataGridViewRow In DataGridViewTimeAmpearsMin.Rows
                                 If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(1).Value Is Nothing Then
-                                    xxy = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(e2.Attribute("Rating").Value) / CDbl(x.Attribute("Rating").Value)), 2)),
+                                    minPoint = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(deviceElement.Attribute("Rating").Value) / CDbl(x.Attribute("Rating").Value)), 2)),
                                                              New XAttribute("y", row.Cells(1).Value)})
-                                    e2.Element("CurveMin").Add(xxy)
+                                    deviceElement.Element("CurveMin").Add(minPoint)
                                 End If
                             Next
                         End If
@@ -111,12 +111,12 @@ Partial Public Class PDEditor
         If TypeOf (_x) Is DeviceInXBinder Then
             'Generate multiples to all For the same device in type but in other ratings
             Dim dx As DeviceInXBinder = _x
-            Dim _y As XElement = _x.x
-            Dim e2 As XElement
-            Dim ee As XElement
-            Dim xxy As XElement
-            For Each e3 In dx.DeviceFamelyXBinder.x.Parent.Elements
-                Dim df As DeviceFamelyXBinder = New DeviceFamelyXBinder(e3)
+            Dim selectedElement As XElement = _x.x
+            Dim deviceElement As XElement
+            Dim maxPoint As XElement
+            Dim minPoint As XElement
+            For Each familyElement In dx.DeviceFamelyXBinder.x.Parent.Elements
+                Dim df As DeviceFamelyXBinder = New DeviceFamelyXBinder(familyElement)
                 If df.Type = dx.Type AndAlso df.MCBCurveType = dx.MCBCurveType Then
                     ' dx.Type does not change inside the loop, so for other types every family is
                     ' visited and none is written.
@@ -124,26 +124,26 @@ Partial Public Class PDEditor
                             dx.Type = DeviceType.EnumDeviceInType.MCB OrElse
                             dx.Type = DeviceType.EnumDeviceInType.RCBO Then
                         For Each dx2 As DeviceInXBinder In df.DeviceInXBinders
-                            e2 = dx2.x
-                            If e2.Element("CurveMax") Is Nothing Then e2.Add(New XElement("CurveMax"))
-                            If Not e2.Element("CurveMax") Is Nothing Then
-                                e2.Element("CurveMax").RemoveNodes()
+                            deviceElement = dx2.x
+                            If deviceElement.Element("CurveMax") Is Nothing Then deviceElement.Add(New XElement("CurveMax"))
+                            If Not deviceElement.Element("CurveMax") Is Nothing Then
+                                deviceElement.Element("CurveMax").RemoveNodes()
                                 For Each row As DataGridViewRow In DataGridViewTimeAmpearsMax.Rows
                                     If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(1).Value Is Nothing Then
-                                        ee = New XElement("P", {New XAttribute("x", Math.Round(CDbl(CDbl(row.Cells(0).Value) * CDbl(e2.Attribute("Rating").Value) / CDbl(_y.Attribute("Rating").Value)), 2)),
+                                        maxPoint = New XElement("P", {New XAttribute("x", Math.Round(CDbl(row.Cells(0).Value) * CDbl(deviceElement.Attribute("Rating").Value) / CDbl(selectedElement.Attribute("Rating").Value), 2)),
                                                                 New XAttribute("y", row.Cells(1).Value)})
-                                        e2.Element("CurveMax").Add(ee)
+                                        deviceElement.Element("CurveMax").Add(maxPoint)
                                     End If
                                 Next
                             End If
-                            If e2.Element("CurveMin") Is Nothing Then e2.Add(New XElement("CurveMin"))
-                            If Not e2.Element("CurveMin") Is Nothing Then
-                                e2.Element("CurveMin").RemoveNodes()
+                            If deviceElement.Element("CurveMin") Is Nothing Then deviceElement.Add(New XElement("CurveMin"))
+                            If Not deviceElement.Element("CurveMin") Is Nothing Then
+                                deviceElement.Element("CurveMin").RemoveNodes()
                                 For Each row As DataGridViewRow In DataGridViewTimeAmpearsMin.Rows
                                     If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(1).Value Is Nothing Then
-                                        xxy = New XElement("P", {New XAttribute("x", Math.Round(CDbl(CDbl(row.Cells(0).Value) * CDbl(e2.Attribute("Rating").Value) / CDbl(_y.Attribute("Rating").Value)), 2)),
+                                        minPoint = New XElement("P", {New XAttribute("x", Math.Round(CDbl(row.Cells(0).Value) * CDbl(deviceElement.Attribute("Rating").Value) / CDbl(selectedElement.Attribute("Rating").Value), 2)),
                                                                  New XAttribute("y", row.Cells(1).Value)})
-                                        e2.Element("CurveMin").Add(xxy)
+                                        deviceElement.Element("CurveMin").Add(minPoint)
                                     End If
                                 Next
                             End If
@@ -168,30 +168,30 @@ Partial Public Class PDEditor
         If Not n Is Nothing Then
             If TypeOf (n.Tag) Is XElement Then
                 Dim x As XElement = n.Tag
-                Dim e2 As XElement
-                Dim ee As XElement
-                Dim xxy As XElement
+                Dim deviceElement As XElement
+                Dim maxPoint As XElement
+                Dim minPoint As XElement
                 If x.Name.LocalName = "DeviceFamely" Then
-                    For Each e2 In x.Element("Devices").Elements
-                        If e2.Element("EarthCurveMax") Is Nothing Then e2.Add(New XElement("EarthCurveMax"))
-                        If Not e2.Element("EarthCurveMax") Is Nothing Then
-                            e2.Element("EarthCurveMax").RemoveNodes()
+                    For Each deviceElement In x.Element("Devices").Elements
+                        If deviceElement.Element("EarthCurveMax") Is Nothing Then deviceElement.Add(New XElement("EarthCurveMax"))
+                        If Not deviceElement.Element("EarthCurveMax") Is Nothing Then
+                            deviceElement.Element("EarthCurveMax").RemoveNodes()
                             For Each row As DataGridViewRow In DataGridViewTimeAmpearsMaxEarth.Rows
                                 If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(1).Value Is Nothing Then
-                                    ee = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(e2.Attribute("Rating").Value)), 2)),
+                                    maxPoint = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(deviceElement.Attribute("Rating").Value)), 2)),
                                                             New XAttribute("y", row.Cells(1).Value)})
-                                    e2.Element("EarthCurveMax").Add(ee)
+                                    deviceElement.Element("EarthCurveMax").Add(maxPoint)
                                 End If
                             Next
                         End If
-                        If e2.Element("EarthCurveMin") Is Nothing Then e2.Add(New XElement("EarthCurveMin"))
-                        If Not e2.Element("EarthCurveMin") Is Nothing Then
-                            e2.Element("EarthCurveMin").RemoveNodes()
+                        If deviceElement.Element("EarthCurveMin") Is Nothing Then deviceElement.Add(New XElement("EarthCurveMin"))
+                        If Not deviceElement.Element("EarthCurveMin") Is Nothing Then
+                            deviceElement.Element("EarthCurveMin").RemoveNodes()
                             For Each row As DataGridViewRow In DataGridViewTimeAmpearsMinEarth.Rows
                                 If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(1).Value Is Nothing Then
-                                    xxy = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(e2.Attribute("Rating").Value)), 2)),
+                                    minPoint = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(deviceElement.Attribute("Rating").Value)), 2)),
                                                              New XAttribute("y", row.Cells(1).Value)})
-                                    e2.Element("EarthCurveMin").Add(xxy)
+                                    deviceElement.Element("EarthCurveMin").Add(minPoint)
                                 End If
                             Next
                         End If
@@ -200,24 +200,24 @@ Partial Public Class PDEditor
                     ' Unlike the family branch, siblings that have no EarthCurveMax or
                     ' EarthCurveMin element get none created here, so their earth curves stay
                     ' absent.
-                    For Each e2 In x.Parent.Elements
-                        If Not e2.Element("EarthCurveMax") Is Nothing Then
-                            e2.Element("EarthCurveMax").RemoveNodes()
+                    For Each deviceElement In x.Parent.Elements
+                        If Not deviceElement.Element("EarthCurveMax") Is Nothing Then
+                            deviceElement.Element("EarthCurveMax").RemoveNodes()
                             For Each row As DataGridViewRow In DataGridViewTimeAmpearsMaxEarth.Rows
                                 If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(1).Value Is Nothing Then
-                                    ee = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(e2.Attribute("Rating").Value) / CDbl(x.Attribute("Rating").Value)), 2)),
+                                    maxPoint = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(deviceElement.Attribute("Rating").Value) / CDbl(x.Attribute("Rating").Value)), 2)),
                                                             New XAttribute("y", row.Cells(1).Value)})
-                                    e2.Element("EarthCurveMax").Add(ee)
+                                    deviceElement.Element("EarthCurveMax").Add(maxPoint)
                                 End If
                             Next
                         End If
-                        If Not e2.Element("EarthCurveMin") Is Nothing Then
-                            e2.Element("EarthCurveMin").RemoveNodes()
+                        If Not deviceElement.Element("EarthCurveMin") Is Nothing Then
+                            deviceElement.Element("EarthCurveMin").RemoveNodes()
                             For Each row As DataGridViewRow In DataGridViewTimeAmpearsMinEarth.Rows
                                 If Not row.Cells(0).Value Is Nothing AndAlso Not row.Cells(1).Value Is Nothing Then
-                                    xxy = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(e2.Attribute("Rating").Value) / CDbl(x.Attribute("Rating").Value)), 2)),
+                                    minPoint = New XElement("P", {New XAttribute("x", Math.Round((CDbl(row.Cells(0).Value) * CDbl(deviceElement.Attribute("Rating").Value) / CDbl(x.Attribute("Rating").Value)), 2)),
                                                              New XAttribute("y", row.Cells(1).Value)})
-                                    e2.Element("EarthCurveMin").Add(xxy)
+                                    deviceElement.Element("EarthCurveMin").Add(minPoint)
                                 End If
                             Next
                         End If
