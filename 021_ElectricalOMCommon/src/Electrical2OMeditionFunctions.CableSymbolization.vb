@@ -110,7 +110,7 @@ Partial Public Module Electrical2OMeditionFunctions
         ' ring 4 it gives "2x2x".
         If element.UseParallelCPC Then pc = element.ParallelCPC & "x" & pc
 
-        Dim D1 As String = ""
+        Dim cpcCarrier As String = ""
         Dim IsArmour As Boolean = False
         Dim IsArmourNear As Boolean = False
         Dim IsArmourSeperateCore As Boolean = False
@@ -119,17 +119,17 @@ Partial Public Module Electrical2OMeditionFunctions
         Dim IsSheathWithCore As Boolean = False
         Dim IsSheathSeperateCore As Boolean = False
         Dim onlyCpcDefault As Boolean = False
-        Dim cc = DirectCast(cables.Item(element.cable), Hashtable)
+        Dim cableEntry = DirectCast(cables.Item(element.cable), Hashtable)
 
         ' onlyCpcDefault is True only when the key exists and its value equals True. A missing key
         ' leaves it False.
-        If cc.ContainsKey("cpc_default") AndAlso cc.Item("cpc_default") = True Then
+        If cableEntry.ContainsKey("cpc_default") AndAlso cableEntry.Item("cpc_default") = True Then
             onlyCpcDefault = True
         End If
 
         ' CPC_Installation is matched against exact English and Greek option texts, so case,
         ' spelling and spacing must match. At most one flag is set. Any other text leaves all
-        ' seven flags False and D1 empty.
+        ' seven flags False and cpcCarrier empty.
         If element.CPC_Installation = "Cable armour" OrElse element.CPC_Installation = "Θωράκιση καλωδίου" Then
             IsArmour = True
         ElseIf element.CPC_Installation = "Cable armour, core and separate conductor" OrElse element.CPC_Installation = "Χωριστά από το καλώδιο, μέσα στο καλώδιο και θωράκιση καλωδίου" Then
@@ -149,19 +149,19 @@ Partial Public Module Electrical2OMeditionFunctions
         ' Any lang other than "_en" gets the Greek word.
         If IsArmourSeperateCore OrElse IsArmourNear OrElse IsArmourWithCore OrElse IsArmour Then
             If lang = "_en" Then
-                D1 = "armour"
+                cpcCarrier = "armour"
             Else
-                D1 = "θωράκιση"
+                cpcCarrier = "θωράκιση"
             End If
         ElseIf IsSheath OrElse IsSheathSeperateCore OrElse IsSheathWithCore Then
             If lang = "_en" Then
-                D1 = "sheath"
+                cpcCarrier = "sheath"
             Else
-                D1 = "περίβλημα"
+                cpcCarrier = "περίβλημα"
             End If
         End If
 
-        ' This runs after the flag block and D1 have read CPC_Installation, and before the branch
+        ' This runs after the flag block and cpcCarrier have read CPC_Installation, and before the branch
         ' tests below read it again. Anything FixCPCLang changes on element is seen only by those
         ' later tests, so keep this order when editing.
         If ForLangFix Then FixCPCLang(element)
@@ -525,7 +525,7 @@ Partial Public Module Electrical2OMeditionFunctions
             End If
         ElseIf IsArmour OrElse IsSheath OrElse element.CPC_Installation = "Cable armour" OrElse element.CPC_Installation = "Cable sheath" OrElse element.CPC_Installation = "Θωράκιση καλωδίου" OrElse element.CPC_Installation = "Περίβλημα καλωδίου" Then
             ' The armour or sheath is the earth, so no earth size is printed, only "E(" plus the
-            ' D1 word, such as "E(armour)".
+            ' cpcCarrier word, such as "E(armour)".
             If (element.type = enumType.typeGeneric AndAlso Not isSplitPhase) OrElse (element.type = enumType.typeFinalCircuit AndAlso element.TreeNodeType = EnumTreeNodeType.FC AndAlso element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.DP) Then
                 If element.cable_core = 0 Then
                     W = "1Cx"
@@ -533,13 +533,13 @@ Partial Public Module Electrical2OMeditionFunctions
                         If is_L1_to_N_XLPE Then
                             element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                         Else
-                            element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                            element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                         End If
                     Else
                         If is_L1_to_N_XLPE Then
                             element._CableSymbolization = ps & "2x" & W & element.getS1ForCableSymbolization()
                         Else
-                            element._CableSymbolization = ps & "2x" & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                            element._CableSymbolization = ps & "2x" & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                         End If
                     End If
                 Else
@@ -547,7 +547,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 End If
             ElseIf element.TreeNodeType <> EnumTreeNodeType.DB AndAlso element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TP Then
@@ -556,14 +556,14 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 Else
                     If is_3Px230V_motor_triangle Then W = "2x3Cx" Else W = "3Cx"
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 End If
             Else
@@ -583,7 +583,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 Else
                     If is_3Px230V_motor_triangle Then
@@ -598,17 +598,17 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 End If
             End If
         ElseIf IsArmourNear OrElse IsSheathSeperateCore OrElse IsArmourSeperateCore Then
-            ' With a separate conductor as well, D1 gets a leading conjunction, giving for example
+            ' With a separate conductor as well, cpcCarrier gets a leading conjunction, giving for example
             ' " + 1x16mm² E(And armour)".
             If lang = "_en" Then
-                D1 = "And " & D1
+                cpcCarrier = "And " & cpcCarrier
             Else
-                D1 = "και " & D1
+                cpcCarrier = "και " & cpcCarrier
             End If
 
             If (element.type = enumType.typeGeneric AndAlso Not isSplitPhase) OrElse (element.type = enumType.typeFinalCircuit AndAlso element.TreeNodeType = EnumTreeNodeType.FC AndAlso element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.DP) Then
@@ -616,13 +616,13 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = "2x" & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = "2x" & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & D1 & ")"
+                        element._CableSymbolization = "2x" & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & cpcCarrier & ")"
                     End If
                 Else
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = "1x" & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = "1x" & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & D1 & ")"
+                        element._CableSymbolization = "1x" & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & cpcCarrier & ")"
                     End If
                 End If
                 If element.cable_core = 0 Then
@@ -630,7 +630,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & "2x" & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & "2x" & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & D1 & ")"
+                        element._CableSymbolization = ps & "2x" & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & cpcCarrier & ")"
                     End If
                 Else
                     W = "2Cx"
@@ -641,7 +641,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & cpcCarrier & ")"
                     End If
                 End If
             ElseIf element.TreeNodeType <> EnumTreeNodeType.DB AndAlso element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TP Then
@@ -650,7 +650,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & cpcCarrier & ")"
                     End If
                 Else
                     ' Only the armour-with-core option counts an earth core here, and only when
@@ -671,7 +671,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & cpcCarrier & ")"
                     End If
                 End If
             Else
@@ -691,7 +691,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & cpcCarrier & ")"
                     End If
                 Else
                     If IsArmourSeperateCore Then
@@ -730,16 +730,16 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + " & pc & element.s2 & "mm² E(" & cpcCarrier & ")"
                     End If
                 End If
             End If
         ElseIf IsArmourWithCore OrElse IsSheathWithCore Then
             ' This gives for example " + E(cable core and armour)", with no earth size.
             If lang = "_en" Then
-                D1 = "cable core and " & D1
+                cpcCarrier = "cable core and " & cpcCarrier
             Else
-                D1 = "στο καλώδιο και " & D1
+                cpcCarrier = "στο καλώδιο και " & cpcCarrier
             End If
 
             If (element.type = enumType.typeGeneric AndAlso Not isSplitPhase) OrElse (element.type = enumType.typeFinalCircuit AndAlso element.TreeNodeType = EnumTreeNodeType.FC AndAlso element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.DP) Then
@@ -748,7 +748,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & "3x" & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & "3x" & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & "3x" & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 Else
                     ' Here only EFViaPh drops the earth core; is_L1_to_N_XLPE does not change the
@@ -758,7 +758,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 End If
             ElseIf element.TreeNodeType <> EnumTreeNodeType.DB AndAlso element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TP Then
@@ -767,7 +767,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 Else
                     If is_L1_to_N_XLPE OrElse element.EFViaPh Then
@@ -790,7 +790,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 End If
             Else
@@ -807,7 +807,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 Else
                     If is_L1_to_N_XLPE OrElse element.EFViaPh Then
@@ -834,7 +834,7 @@ Partial Public Module Electrical2OMeditionFunctions
                     If is_L1_to_N_XLPE Then
                         element._CableSymbolization = ps & W & element.getS1ForCableSymbolization()
                     Else
-                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & D1 & ")"
+                        element._CableSymbolization = ps & W & element.getS1ForCableSymbolization() & " + E(" & cpcCarrier & ")"
                     End If
                 End If
             End If
