@@ -48,13 +48,13 @@ Public Class LoadSchedules
         ' document is not set up until then.
         If IsLoad = False Then Exit Sub
 
-        Dim obj As db = ComboBox1.SelectedItem
+        Dim board As db = ComboBox1.SelectedItem
 
-        If obj Is Nothing Then Exit Sub
+        If board Is Nothing Then Exit Sub
 
         UnderList = True
         ListBox1.Items.Clear()
-        For Each el As element In obj.Nodes
+        For Each el As element In board.Nodes
             ' Only nodes whose name starts with "ELEMENT" are listed as loads.
             If el.Name.StartsWith("ELEMENT") Then
                 ListBox1.Items.Add(el)
