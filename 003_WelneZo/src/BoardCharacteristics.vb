@@ -21,57 +21,57 @@ Public Class BoardCharacteristics
     Public Sub FillFromProject()
         If _dbtest IsNot Nothing Then
             If _dbtest.db IsNot Nothing Then
-                Dim obj As db = _dbtest.db
+                Dim board As db = _dbtest.db
                 ' Location is taken from the premises type description, not from any per-board
                 ' location.
-                TextBoxExLocation.Text = obj.PremisesSettings.PremisesTypeDescription
+                TextBoxExLocation.Text = board.PremisesSettings.PremisesTypeDescription
 
                 If _dbtest.IsMain = False Then
                     TextBoxExSupplyFrom.Text = _dbtest.GetFedFrom()
                     ' The type value is written as the number of phases, so 1 is treated as single
                     ' phase below.
-                    TextBoxExNoPhases.Text = obj.type
+                    TextBoxExNoPhases.Text = board.type
 
-                    If obj.type = 1 Then
+                    If board.type = 1 Then
                         ' Math.Round on a Double rounds half to even: 229.6 gives 230, but 230.5
                         ' gives 230 and 231.5 gives 232.
-                        TextBoxExVolatage.Text = Math.Round(obj.VoltsPhase)
+                        TextBoxExVolatage.Text = Math.Round(board.VoltsPhase)
                         ' Only the single-phase branch touches phase sequence. A three-phase board
                         ' keeps whatever was already selected.
                         ComboBoxPhaseSeruence.SelectedItem = "N/A"
                     Else
-                        TextBoxExVolatage.Text = Math.Round(obj.VoltsThreePhase)
+                        TextBoxExVolatage.Text = Math.Round(board.VoltsThreePhase)
                     End If
 
-                    If obj.useCPD Then
-                        TextBoxExOCPD_BSEN.Text = obj.DeviceInSC.DeviceFamelyParent.Compliance
-                        TextBoxExOCPD_Rating.Text = obj.DeviceInSC.getEffectiveRating(obj.DeviceSettings)
+                    If board.useCPD Then
+                        TextBoxExOCPD_BSEN.Text = board.DeviceInSC.DeviceFamelyParent.Compliance
+                        TextBoxExOCPD_Rating.Text = board.DeviceInSC.getEffectiveRating(board.DeviceSettings)
                     End If
                     ' The incomer device supplies the RCD details only when it reports an IΔn
                     ' above zero. Otherwise a separate incomer RCD is used if present. If neither
                     ' applies, the RCD fields keep their previous values.
-                    If obj.useIncomerSC AndAlso obj.DeviceInIncomerSC.IDn_RCD(obj._DeviceSettingsIncomer) > 0 Then
-                        TextBoxExRCD_BSEN.Text = obj.DeviceInIncomerSC.DeviceFamelyParent.Compliance
+                    If board.useIncomerSC AndAlso board.DeviceInIncomerSC.IDn_RCD(board._DeviceSettingsIncomer) > 0 Then
+                        TextBoxExRCD_BSEN.Text = board.DeviceInIncomerSC.DeviceFamelyParent.Compliance
                         ' The RCD pole count is taken from the board's phase count.
-                        TextBoxExRCD_Poles.Text = obj.type
-                        TextBoxExRCD_mA.Text = obj.DeviceInIncomerSC.IDn_RCD(obj._DeviceSettingsIncomer)
+                        TextBoxExRCD_Poles.Text = board.type
+                        TextBoxExRCD_mA.Text = board.DeviceInIncomerSC.IDn_RCD(board._DeviceSettingsIncomer)
                     Else
-                        If obj._useIncomerEarth Then
-                            TextBoxExRCD_BSEN.Text = obj.DeviceInIncomerRCD.DeviceFamelyParent.Compliance
-                            TextBoxExRCD_Poles.Text = obj.type
-                            TextBoxExRCD_mA.Text = obj.IncomerIDn_RCD
+                        If board._useIncomerEarth Then
+                            TextBoxExRCD_BSEN.Text = board.DeviceInIncomerRCD.DeviceFamelyParent.Compliance
+                            TextBoxExRCD_Poles.Text = board.type
+                            TextBoxExRCD_mA.Text = board.IncomerIDn_RCD
                         End If
 
                     End If
 
-                    If obj.useIncomerSPD Then
+                    If board.useIncomerSPD Then
                         ' The board's own SPD settings win. Failing that, the first node flagged
                         ' as an SPD is used. If no node is flagged, the SPD details are left
                         ' unchanged.
-                        If obj._SPDSettings IsNot Nothing Then
-                            ComboBoxSPDDetails.Text = obj._SPDSettings.Type
+                        If board._SPDSettings IsNot Nothing Then
+                            ComboBoxSPDDetails.Text = board._SPDSettings.Type
                         Else
-                            For Each comp As ElectricalOMCommon.element In obj.Nodes
+                            For Each comp As ElectricalOMCommon.element In board.Nodes
                                 If comp.SPD Then
                                     ComboBoxSPDDetails.Text = comp._SPDSettings.Type
                                     Exit For
