@@ -56,11 +56,11 @@ Partial Public Class EICR_Report_26
     XrLabel108.BeforePrint, XrLabel178.BeforePrint, XrLabel259.BeforePrint, XrLabel215.BeforePrint, XrLabel69.BeforePrint
 
         ' This is to change back color of the labels 
-        Dim c1 As Integer = CType(Parameters("Color").Value, Integer)
+        Dim argb As Integer = CType(Parameters("Color").Value, Integer)
         ' FromArgb reads Color as packed ARGB with alpha in the top byte, so &HFFFF0000 (-65536)
         ' gives opaque red. A value without alpha bits, such as &HFF0000, gives a fully
         ' transparent back colour.
-        CType(sender, XRLabel).BackColor = System.Drawing.Color.FromArgb(c1)
+        CType(sender, XRLabel).BackColor = System.Drawing.Color.FromArgb(argb)
 
     End Sub
     ''' <summary>
