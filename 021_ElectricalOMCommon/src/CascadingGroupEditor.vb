@@ -486,14 +486,14 @@ Public Class CascadingGroupEditor
                     If m.Attribute("M").Value = Manufacture.Name Then
                         ' loop up
                         For Each up In m.Elements
-                            Dim s As String = up.Attribute("ID").Value
-                            If selectedUp.ContainsKey(s) Then
-                                dgv.Columns.Add(selectedUp(s).Id, selectedUp(s).Name)
+                            Dim upId As String = up.Attribute("ID").Value
+                            If selectedUp.ContainsKey(upId) Then
+                                dgv.Columns.Add(selectedUp(upId).Id, selectedUp(upId).Name)
 
                                 ' for each down
                                 For Each down In up.Elements
-                                    Dim d1 As String = down.Attribute("ID").Value
-                                    If selectedDowns.ContainsKey(d1) Then
+                                    Dim downId As String = down.Attribute("ID").Value
+                                    If selectedDowns.ContainsKey(downId) Then
                                         If Not CBool(down.Attribute("R").Value) Then
                                             Dim values(dgv.Columns.Count) As Object
 
@@ -503,8 +503,8 @@ Public Class CascadingGroupEditor
                                             Dim index As Integer = dgv.Rows.Add(values)
 
                                             Dim row = dgv.Rows.Item(index)
-                                            selectedDowns.Item(d1).Cascading_HasRatingRage = False
-                                            row.HeaderCell.Value = selectedDowns.Item(d1).NameForCascading
+                                            selectedDowns.Item(downId).Cascading_HasRatingRage = False
+                                            row.HeaderCell.Value = selectedDowns.Item(downId).NameForCascading
 
                                         Else
                                             ' Each range child becomes its own row. The range is
@@ -519,11 +519,11 @@ Public Class CascadingGroupEditor
                                                 Dim index As Integer = dgv.Rows.Add(values)
 
                                                 Dim row = dgv.Rows.Item(index)
-                                                selectedDowns.Item(d1).Cascading_HasRatingRage = True
-                                                selectedDowns.Item(d1).Cascading_RatingRageFrom = t.Attribute("F").Value
-                                                selectedDowns.Item(d1).Cascading_RatingRageTo = t.Attribute("T").Value
+                                                selectedDowns.Item(downId).Cascading_HasRatingRage = True
+                                                selectedDowns.Item(downId).Cascading_RatingRageFrom = t.Attribute("F").Value
+                                                selectedDowns.Item(downId).Cascading_RatingRageTo = t.Attribute("T").Value
 
-                                                row.HeaderCell.Value = selectedDowns.Item(d1).NameForCascading
+                                                row.HeaderCell.Value = selectedDowns.Item(downId).NameForCascading
 
                                             Next
                                         End If
@@ -549,12 +549,12 @@ Public Class CascadingGroupEditor
     ''' </summary>
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         If MessageBox.Show("Confirm fix", "", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) = DialogResult.OK Then
-            Dim d1 As XDocument = XDocument.Load("c:\tmp\c.xml")
-            Dim d2 As XDocument = XDocument.Load("c:\tmp\c.dat")
+            Dim templateDoc As XDocument = XDocument.Load("c:\tmp\c.xml")
+            Dim actualDoc As XDocument = XDocument.Load("c:\tmp\c.dat")
             Dim data As New Dictionary(Of XElement, List(Of XElement))
-            For Each mACT As XElement In d2.Root.Elements
+            For Each mACT As XElement In actualDoc.Root.Elements
                 If mACT.Attribute("M").Value = "ABB" Then
-                    For Each mTemplate As XElement In d1.Root.Elements
+                    For Each mTemplate As XElement In templateDoc.Root.Elements
                         If mTemplate.Attribute("M").Value = mACT.Attribute("M").Value Then
                             For Each up As XElement In mACT.Elements
                                 For Each upT As XElement In mTemplate.Elements
@@ -596,7 +596,7 @@ Public Class CascadingGroupEditor
                     k.Add(v)
                 Next
             Next
-            d1.Save("c:\tmp\c.xml")
+            templateDoc.Save("c:\tmp\c.xml")
             MessageBox.Show("Saved!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
