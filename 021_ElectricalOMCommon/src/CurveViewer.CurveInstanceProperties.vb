@@ -245,11 +245,11 @@ Partial Class [CurveViewer]
                     ' it becomes VoltsPhase / TxVoltsPhaseEffective; for example, 230 / 6350 gives
                     ' about 0.036.
                     If TypeOf element Is db AndAlso cv.ActiveDevs IsNot Nothing AndAlso cv.ActiveDevs.Count > 1 AndAlso cv.ActiveDevs(0) Is element Then
-                        Dim d1 = DirectCast(element, db)
-                        If d1.IsTransformer Then
-                            VoltageStep = d1.VoltsPhase / d1.TxVoltsPhaseEffective()
-                        ElseIf d1.UpstreamVoltageStepForSelectivity > 0 Then
-                            VoltageStep = d1.UpstreamVoltageStepForSelectivity
+                        Dim firstActiveBoard = DirectCast(element, db)
+                        If firstActiveBoard.IsTransformer Then
+                            VoltageStep = firstActiveBoard.VoltsPhase / firstActiveBoard.TxVoltsPhaseEffective()
+                        ElseIf firstActiveBoard.UpstreamVoltageStepForSelectivity > 0 Then
+                            VoltageStep = firstActiveBoard.UpstreamVoltageStepForSelectivity
                         End If
                     End If
 
