@@ -402,50 +402,50 @@ Partial Public Class DeviceIn
         ''' later against the new DeviceIn, not the source.
         ''' </summary>
         Public Overrides Function Clone(d As DeviceIn, Optional old_version As DeviceSetting = Nothing) As DeviceSetting
-            Dim d1 As New DeviceSettingRelay(d)
-            d1._Ir = _Ir
-            d1._IrPickUp = _IrPickUp
-            d1._tms = _tms
-            d1._IrEF = _IrEF
-            d1._IrPickUpEF = _IrPickUpEF
-            d1._tmsEF = _tmsEF
-            d1._relayCurve = _relayCurve
-            d1._relayCTPrimary = _relayCTPrimary
-            d1._relayCTSecondary = _relayCTSecondary
-            d1._RelayRating = _RelayRating
-            d1._breakerOpening = _breakerOpening
-            d1._realayTolerance = _realayTolerance
-            d1._EFSetting = _EFSetting
-            d1._crvA = _crvA
-            d1._crvB = _crvB
-            d1._crvC = _crvC
-            d1._crvE = _crvE
-            d1._minOp = _minOp
-            d1._mfr = _mfr
+            Dim settingCopy As New DeviceSettingRelay(d)
+            settingCopy._Ir = _Ir
+            settingCopy._IrPickUp = _IrPickUp
+            settingCopy._tms = _tms
+            settingCopy._IrEF = _IrEF
+            settingCopy._IrPickUpEF = _IrPickUpEF
+            settingCopy._tmsEF = _tmsEF
+            settingCopy._relayCurve = _relayCurve
+            settingCopy._relayCTPrimary = _relayCTPrimary
+            settingCopy._relayCTSecondary = _relayCTSecondary
+            settingCopy._RelayRating = _RelayRating
+            settingCopy._breakerOpening = _breakerOpening
+            settingCopy._realayTolerance = _realayTolerance
+            settingCopy._EFSetting = _EFSetting
+            settingCopy._crvA = _crvA
+            settingCopy._crvB = _crvB
+            settingCopy._crvC = _crvC
+            settingCopy._crvE = _crvE
+            settingCopy._minOp = _minOp
+            settingCopy._mfr = _mfr
             ' An existing override is taken from the source and duplicated below.
-            d1._details = _details
+            settingCopy._details = _details
             ' Deep-copy the override so the clone is independent of the source device's
             ' Details instance.  Only triggered by the file-plugin path
             ' where _details was set at edit time; the file-data path keeps (_mfr, null)
             ' and inherits at runtime.
             If _details IsNot Nothing Then
-                d1._details = _details.Copy()
+                settingCopy._details = _details.Copy()
             End If
-            d1._tolMM = _tolMM
-            d1._tolIMin = _tolIMin
-            d1._tolIMax = _tolIMax
-            d1._tolTMin = _tolTMin
-            d1._tolTMax = _tolTMax
-            d1._tolMsMin = _tolMsMin
-            d1._tolMsMax = _tolMsMax
-            d1._tolMsAdd = _tolMsAdd
-            d1._tolDt = _tolDt
-            d1._tolDtTMin = _tolDtTMin
-            d1._tolDtTMax = _tolDtTMax
-            d1._tolDtMsMin = _tolDtMsMin
-            d1._tolDtMsMax = _tolDtMsMax
-            d1._tolDtMsAdd = _tolDtMsAdd
-            Return d1
+            settingCopy._tolMM = _tolMM
+            settingCopy._tolIMin = _tolIMin
+            settingCopy._tolIMax = _tolIMax
+            settingCopy._tolTMin = _tolTMin
+            settingCopy._tolTMax = _tolTMax
+            settingCopy._tolMsMin = _tolMsMin
+            settingCopy._tolMsMax = _tolMsMax
+            settingCopy._tolMsAdd = _tolMsAdd
+            settingCopy._tolDt = _tolDt
+            settingCopy._tolDtTMin = _tolDtTMin
+            settingCopy._tolDtTMax = _tolDtTMax
+            settingCopy._tolDtMsMin = _tolDtMsMin
+            settingCopy._tolDtMsMax = _tolDtMsMax
+            settingCopy._tolDtMsAdd = _tolDtMsAdd
+            Return settingCopy
         End Function
         ''' <summary>
         ''' A relay's value is always its Ir, whatever index is passed.
@@ -726,41 +726,41 @@ Partial Public Class DeviceIn
             End Set
         End Property
         Public Overridable Function Clone(d As DeviceIn, Optional old_version As DeviceSetting = Nothing) As DeviceSetting
-            Dim d1 As New DeviceSetting(d)
+            Dim settingCopy As New DeviceSetting(d)
             ' Lists are copied into new instances so editing the clone's settings leaves the
             ' source unchanged.
-            d1._SettingValues = New List(Of Double)(Me._SettingValues.ToArray)
-            d1._SettingLabels = New List(Of String)(Me._SettingLabels.ToArray)
-            If Me._RatingMultipliersForLT IsNot Nothing Then d1._RatingMultipliersForLT = New List(Of Double)(Me._RatingMultipliersForLT.ToArray)
-            d1._Setting = Me._Setting
-            d1._i2t = Me._i2t
-            d1._i2tEnabled = Me._i2tEnabled
-            d1._i2tAlways = Me._i2tAlways
-            d1._i2tOn = Me._i2tOn
-            d1._imFixed = Me._imFixed
-            d1._RatingMultiplier = Me._RatingMultiplier
+            settingCopy._SettingValues = New List(Of Double)(Me._SettingValues.ToArray)
+            settingCopy._SettingLabels = New List(Of String)(Me._SettingLabels.ToArray)
+            If Me._RatingMultipliersForLT IsNot Nothing Then settingCopy._RatingMultipliersForLT = New List(Of Double)(Me._RatingMultipliersForLT.ToArray)
+            settingCopy._Setting = Me._Setting
+            settingCopy._i2t = Me._i2t
+            settingCopy._i2tEnabled = Me._i2tEnabled
+            settingCopy._i2tAlways = Me._i2tAlways
+            settingCopy._i2tOn = Me._i2tOn
+            settingCopy._imFixed = Me._imFixed
+            settingCopy._RatingMultiplier = Me._RatingMultiplier
             ' The field is set directly because the property setter calls
             ' Container.SetControling(), and the new clone has no container yet.
-            d1._SelectedSettingIndex = Me._SelectedSettingIndex
-            d1._SettingType = Me._SettingType
-            d1._SettingValueType = Me._SettingValueType
-            d1._slope = Me._slope
-            d1._lw = Me._lw
-            d1._lws = Me._lws
-            d1._i2tTn = Me._i2tTn
-            d1._i2tTx = Me._i2tTx
-            d1._Track = Me._Track
-            d1._MaxInMultiplierForIi = Me._MaxInMultiplierForIi
-            d1._GC_MultiplierOnRating = Me._GC_MultiplierOnRating
-            d1._GC_Absolute = Me._GC_Absolute
-            d1._Tmax = Me._Tmax
-            d1._Tmin = Me._Tmin
-            If TminS IsNot Nothing Then d1._TminS = New List(Of Double)(Me.TminS.ToArray)
-            If TmaxS IsNot Nothing Then d1._TmaxS = New List(Of Double)(Me.TmaxS.ToArray)
+            settingCopy._SelectedSettingIndex = Me._SelectedSettingIndex
+            settingCopy._SettingType = Me._SettingType
+            settingCopy._SettingValueType = Me._SettingValueType
+            settingCopy._slope = Me._slope
+            settingCopy._lw = Me._lw
+            settingCopy._lws = Me._lws
+            settingCopy._i2tTn = Me._i2tTn
+            settingCopy._i2tTx = Me._i2tTx
+            settingCopy._Track = Me._Track
+            settingCopy._MaxInMultiplierForIi = Me._MaxInMultiplierForIi
+            settingCopy._GC_MultiplierOnRating = Me._GC_MultiplierOnRating
+            settingCopy._GC_Absolute = Me._GC_Absolute
+            settingCopy._Tmax = Me._Tmax
+            settingCopy._Tmin = Me._Tmin
+            If TminS IsNot Nothing Then settingCopy._TminS = New List(Of Double)(Me.TminS.ToArray)
+            If TmaxS IsNot Nothing Then settingCopy._TmaxS = New List(Of Double)(Me.TmaxS.ToArray)
             ' Only the explicit flag is carried over from old_version. I2tAlways and I2tOn
             ' still come from this instance, so I2tEnabled can read True anyway.
-            If old_version IsNot Nothing Then d1._i2tEnabled = old_version._i2tEnabled
-            Return d1
+            If old_version IsNot Nothing Then settingCopy._i2tEnabled = old_version._i2tEnabled
+            Return settingCopy
         End Function
         Private _container As DeviceSettingContainer
         Public Property Container As DeviceSettingContainer
