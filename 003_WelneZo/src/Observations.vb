@@ -630,44 +630,44 @@ Public Class Observations
             Try
                 If TypeOf _CertificateForm Is EICR_TabPages Then
                     Dim EICR As EICR_TabPages = _CertificateForm
-                    Dim obj As ElectricalOMCommon.DBObservation = GridControl1.DataSource(GridView1.GetDataSourceRowIndex(e.RowHandle))
-                    If TypeOf obj._Ref Is ElectricalOMCommon.DBTest Then
-                        EICR.DB_TestResults1.ComboboxDBs.SelectedItem = obj._Ref
+                    Dim rowObservation As ElectricalOMCommon.DBObservation = GridControl1.DataSource(GridView1.GetDataSourceRowIndex(e.RowHandle))
+                    If TypeOf rowObservation._Ref Is ElectricalOMCommon.DBTest Then
+                        EICR.DB_TestResults1.ComboboxDBs.SelectedItem = rowObservation._Ref
                         EICR.TabPane1.SelectedPage = EICR.TabNavigationPageDBs
-                    ElseIf TypeOf obj._Ref Is ElectricalOMCommon.DBRow Then
-                        EICR.DB_TestResults1.ComboboxDBs.SelectedItem = DirectCast(obj._Ref, ElectricalOMCommon.DBRow).Owner
-                        EICR.DB_TestResults1.BandedGridView1.FocusedRowHandle = DirectCast(obj._Ref, ElectricalOMCommon.DBRow).Owner.DBRows.IndexOf(CType(obj._Ref, ElectricalOMCommon.DBRow))
+                    ElseIf TypeOf rowObservation._Ref Is ElectricalOMCommon.DBRow Then
+                        EICR.DB_TestResults1.ComboboxDBs.SelectedItem = DirectCast(rowObservation._Ref, ElectricalOMCommon.DBRow).Owner
+                        EICR.DB_TestResults1.BandedGridView1.FocusedRowHandle = DirectCast(rowObservation._Ref, ElectricalOMCommon.DBRow).Owner.DBRows.IndexOf(CType(rowObservation._Ref, ElectricalOMCommon.DBRow))
                         EICR.TabPane1.SelectedPage = EICR.TabNavigationPageDBs
-                    ElseIf TypeOf obj._Ref Is ElectricalOMCommon.InspectedItem Then
-                        If TypeOf DirectCast(obj._Ref, ElectricalOMCommon.InspectedItem)._Ref Is ElectricalOMCommon.CertificateBase Then
+                    ElseIf TypeOf rowObservation._Ref Is ElectricalOMCommon.InspectedItem Then
+                        If TypeOf DirectCast(rowObservation._Ref, ElectricalOMCommon.InspectedItem)._Ref Is ElectricalOMCommon.CertificateBase Then
                             ' An item owned by the certificate is found by its position in the
                             ' inspection schedule grid's list.
-                            EICR.ScheduleOfInspectionItemsCondition1.GridView1.FocusedRowHandle = EICR.ScheduleOfInspectionItemsCondition1.GridControl1.DataSource.IndexOf(obj._Ref)
+                            EICR.ScheduleOfInspectionItemsCondition1.GridView1.FocusedRowHandle = EICR.ScheduleOfInspectionItemsCondition1.GridControl1.DataSource.IndexOf(rowObservation._Ref)
 
                             EICR.TabPane1.SelectedPage = EICR.TabNavigationInspection
-                        ElseIf TypeOf DirectCast(obj._Ref, ElectricalOMCommon.InspectedItem)._Ref Is ElectricalOMCommon.DBTest Then
-                            EICR.DB_TestResults1.ComboboxDBs.SelectedItem = DirectCast(obj._Ref, ElectricalOMCommon.InspectedItem)._Ref
+                        ElseIf TypeOf DirectCast(rowObservation._Ref, ElectricalOMCommon.InspectedItem)._Ref Is ElectricalOMCommon.DBTest Then
+                            EICR.DB_TestResults1.ComboboxDBs.SelectedItem = DirectCast(rowObservation._Ref, ElectricalOMCommon.InspectedItem)._Ref
                             EICR.TabPane1.SelectedPage = EICR.TabNavigationPageDBs
 
                         End If
                     End If
                 ElseIf TypeOf _CertificateForm Is EICR_TabPages_26 Then
                     Dim EICR As EICR_TabPages_26 = _CertificateForm
-                    Dim obj As ElectricalOMCommon.DBObservation = GridControl1.DataSource(GridView1.GetDataSourceRowIndex(e.RowHandle))
-                    If TypeOf obj._Ref Is ElectricalOMCommon.DBTest Then
-                        EICR.DB_TestResults1.ComboboxDBs.SelectedItem = obj._Ref
+                    Dim rowObservation As ElectricalOMCommon.DBObservation = GridControl1.DataSource(GridView1.GetDataSourceRowIndex(e.RowHandle))
+                    If TypeOf rowObservation._Ref Is ElectricalOMCommon.DBTest Then
+                        EICR.DB_TestResults1.ComboboxDBs.SelectedItem = rowObservation._Ref
                         EICR.TabPane1.SelectedPage = EICR.TabNavigationPageDBs
-                    ElseIf TypeOf obj._Ref Is ElectricalOMCommon.DBRow Then
-                        EICR.DB_TestResults1.ComboboxDBs.SelectedItem = DirectCast(obj._Ref, ElectricalOMCommon.DBRow).Owner
-                        EICR.DB_TestResults1.BandedGridView1.FocusedRowHandle = DirectCast(obj._Ref, ElectricalOMCommon.DBRow).Owner.DBRows.IndexOf(CType(obj._Ref, ElectricalOMCommon.DBRow))
+                    ElseIf TypeOf rowObservation._Ref Is ElectricalOMCommon.DBRow Then
+                        EICR.DB_TestResults1.ComboboxDBs.SelectedItem = DirectCast(rowObservation._Ref, ElectricalOMCommon.DBRow).Owner
+                        EICR.DB_TestResults1.BandedGridView1.FocusedRowHandle = DirectCast(rowObservation._Ref, ElectricalOMCommon.DBRow).Owner.DBRows.IndexOf(CType(rowObservation._Ref, ElectricalOMCommon.DBRow))
                         EICR.TabPane1.SelectedPage = EICR.TabNavigationPageDBs
-                    ElseIf TypeOf obj._Ref Is ElectricalOMCommon.InspectedItem Then
-                        If TypeOf DirectCast(obj._Ref, ElectricalOMCommon.InspectedItem)._Ref Is ElectricalOMCommon.CertificateBase Then
-                            EICR.ScheduleOfInspectionItemsCondition1.GridView1.FocusedRowHandle = EICR.ScheduleOfInspectionItemsCondition1.GridControl1.DataSource.IndexOf(obj._Ref)
+                    ElseIf TypeOf rowObservation._Ref Is ElectricalOMCommon.InspectedItem Then
+                        If TypeOf DirectCast(rowObservation._Ref, ElectricalOMCommon.InspectedItem)._Ref Is ElectricalOMCommon.CertificateBase Then
+                            EICR.ScheduleOfInspectionItemsCondition1.GridView1.FocusedRowHandle = EICR.ScheduleOfInspectionItemsCondition1.GridControl1.DataSource.IndexOf(rowObservation._Ref)
 
                             EICR.TabPane1.SelectedPage = EICR.TabNavigationInspection
-                        ElseIf TypeOf DirectCast(obj._Ref, ElectricalOMCommon.InspectedItem)._Ref Is ElectricalOMCommon.DBTest Then
-                            EICR.DB_TestResults1.ComboboxDBs.SelectedItem = DirectCast(obj._Ref, ElectricalOMCommon.InspectedItem)._Ref
+                        ElseIf TypeOf DirectCast(rowObservation._Ref, ElectricalOMCommon.InspectedItem)._Ref Is ElectricalOMCommon.DBTest Then
+                            EICR.DB_TestResults1.ComboboxDBs.SelectedItem = DirectCast(rowObservation._Ref, ElectricalOMCommon.InspectedItem)._Ref
                             EICR.TabPane1.SelectedPage = EICR.TabNavigationPageDBs
 
                         End If
@@ -681,7 +681,7 @@ Public Class Observations
         ElseIf e.Column Is Me.Attachments Then
 
             GridView1.CloseEditor()
-            Dim obj As ElectricalOMCommon.DBObservation = GridView1.DataSource(GridView1.GetFocusedDataSourceRowIndex)
+            Dim rowObservation As ElectricalOMCommon.DBObservation = GridView1.DataSource(GridView1.GetFocusedDataSourceRowIndex)
             Dim df As New AttachmentsForm
             ' In certificate mode the attachments dialog is read-only exactly when the certificate
             ' is locked. Otherwise it follows _ReadOnly.
@@ -694,9 +694,9 @@ Public Class Observations
                 df.AttachmentsGrid1.Locked = _ReadOnly
                 df.ToolStrip1.Enabled = Not _ReadOnly
             End If
-            df.AttachmentsGrid1._observation = obj
+            df.AttachmentsGrid1._observation = rowObservation
 
-            df.AttachmentsGrid1.init(obj)
+            df.AttachmentsGrid1.init(rowObservation)
             df.ShowDialog(Me)
             ' The form is marked as needing a save after the dialog closes, whether or not
             ' attachments changed.
