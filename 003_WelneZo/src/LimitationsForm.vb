@@ -75,13 +75,13 @@ Public Class LimitationsForm
     Private Sub ToolStripButton1_Click_1(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         Using dialog As New LimitationsTemplates
         If dialog.ShowDialog(Me) = DialogResult.OK Then
-            Dim obj As Limitation
+            Dim newLimitation As Limitation
             For Each Item As Integer In dialog.GridView1.GetSelectedRows
                 ' Each selected template row is cloned for this reference and appended, and the
                 ' grid is reloaded once after the loop.
-                obj = dialog.GridView1.GetRow(Item).Clone(LimitationsGrid1._Reference)
-                obj._Ref = LimitationsGrid1._Reference
-                obj._Ref.Limitations.Add(obj)
+                newLimitation = dialog.GridView1.GetRow(Item).Clone(LimitationsGrid1._Reference)
+                newLimitation._Ref = LimitationsGrid1._Reference
+                newLimitation._Ref.Limitations.Add(newLimitation)
             Next
             LimitationsGrid1.reload()
         End If
@@ -108,12 +108,12 @@ Public Class LimitationsForm
                     ' Taken before Remove: removal shifts later items down, so inserting at this
                     ' index puts the replacement where the old one stood.
                     Dim index As Integer = cert.Limitations.IndexOf(main_clim)
-                    Dim obj As Limitation = clim.Clone(cert)
+                    Dim newLimitation As Limitation = clim.Clone(cert)
                     cert.Limitations.Remove(main_clim)
-                    cert.Limitations.Insert(index, obj)
+                    cert.Limitations.Insert(index, newLimitation)
                 Else
-                    Dim obj As Limitation = clim.Clone(cert)
-                    cert.Limitations.Add(obj)
+                    Dim newLimitation As Limitation = clim.Clone(cert)
+                    cert.Limitations.Add(newLimitation)
                 End If
             Next
         End If
