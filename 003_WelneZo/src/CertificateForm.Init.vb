@@ -169,24 +169,24 @@ Partial Public Class CertificateForm
     Public Sub FixFireAlarmStandard(_ctrl As Control)
         For Each ctrl As Control In _ctrl.Controls
             If TypeOf (ctrl) Is Label Then
-                Dim _ctrl1 As Label = ctrl
-                If _ctrl1.Text.Contains("1:2017") = True Then
-                    _ctrl1.Text = _ctrl1.Text.Replace("1:2017", "1:2025")
+                Dim captionControl As Label = ctrl
+                If captionControl.Text.Contains("1:2017") = True Then
+                    captionControl.Text = captionControl.Text.Replace("1:2017", "1:2025")
                 End If
             ElseIf TypeOf (ctrl) Is DevExpress.XtraEditors.LabelControl Then
-                Dim _ctrl1 As DevExpress.XtraEditors.LabelControl = ctrl
-                If _ctrl1.Text.Contains("1:2017") = True Then
-                    _ctrl1.Text = _ctrl1.Text.Replace("1:2017", "1:2025")
+                Dim captionControl As DevExpress.XtraEditors.LabelControl = ctrl
+                If captionControl.Text.Contains("1:2017") = True Then
+                    captionControl.Text = captionControl.Text.Replace("1:2017", "1:2025")
                 End If
             ElseIf TypeOf (ctrl) Is CheckBox Then
-                Dim _ctrl1 As CheckBox = ctrl
-                If _ctrl1.Text.Contains("1:2017") = True Then
-                    _ctrl1.Text = _ctrl1.Text.Replace("1:2017", "1:2025")
+                Dim captionControl As CheckBox = ctrl
+                If captionControl.Text.Contains("1:2017") = True Then
+                    captionControl.Text = captionControl.Text.Replace("1:2017", "1:2025")
                 End If
             ElseIf TypeOf (ctrl) Is DevExpress.XtraEditors.CheckEdit Then
-                Dim _ctrl1 As DevExpress.XtraEditors.CheckEdit = ctrl
-                If _ctrl1.Text.Contains("1:2017") = True Then
-                    _ctrl1.Text = _ctrl1.Text.Replace("1:2017", "1:2025")
+                Dim captionControl As DevExpress.XtraEditors.CheckEdit = ctrl
+                If captionControl.Text.Contains("1:2017") = True Then
+                    captionControl.Text = captionControl.Text.Replace("1:2017", "1:2025")
                 End If
             Else
                 FixFireAlarmStandard(ctrl)
