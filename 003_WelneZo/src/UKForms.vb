@@ -36,13 +36,13 @@ Partial Public Class UKForms
                 ' The reminder flag and the next-inspection text both come from the settings. The
                 ' date on the next line is parsed from that same text, so the text and the date on
                 ' a new certificate agree.
-                CType(c, CertificateBase).SetNextInsepctionDate = s.DefaultReminderNextInspection
+                c.SetNextInsepctionDate = s.DefaultReminderNextInspection
 
                 DirectCast(c, ElectricalInstallationCertificate).P1_NextInspection = s.DefaultNextInspection
                 c.NextInsepctionDate = General.GetDateFromString(s.DefaultNextInspection, Now)
             ElseIf TypeOf c Is ElectricalInstallationConditionReport Then
 
-                CType(c, CertificateBase).SetNextInsepctionDate = s.DefaultReminderNextInspection
+                c.SetNextInsepctionDate = s.DefaultReminderNextInspection
 
                 DirectCast(c, ElectricalInstallationConditionReport).P3_I_NextInspection = s.DefaultNextInspection
                 c.NextInsepctionDate = General.GetDateFromString(s.DefaultNextInspection, Now)
@@ -77,38 +77,38 @@ Partial Public Class UKForms
             ' Only the first matching branch of this chain runs. If a type listed later derived
             ' from one listed earlier, it would be filled by the earlier branch.
             If TypeOf c Is ElectricalInstallationCertificate Then
-                Dim c1 As ElectricalInstallationCertificate = c
+                Dim typedCert As ElectricalInstallationCertificate = c
 
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
 
                 If Address IsNot Nothing Then
                     ' The installation name comes first, then a space, a line break and the
                     ' formatted address lines, all in one field. The postcode is kept in its own
                     ' field.
-                    c1.P1_InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.P1_InstallationPostcode = Address.PostCode
+                    typedCert.P1_InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.P1_InstallationPostcode = Address.PostCode
                 End If
 
                 ' The engineer row fills the first designer-construct-inspect slot only when the
                 ' certificate is set to a single engineer.
-                If c1.OneEngineer AndAlso Engineer IsNot Nothing Then 'set all engineers to Engineer 1
-                    c1.P1_DesignConstructInspect_1 = Engineer.FullName
-                    c1.P1_DesignConstructInspect_1_Sign_File = Engineer.SignatureFile
+                If typedCert.OneEngineer AndAlso Engineer IsNot Nothing Then 'set all engineers to Engineer 1
+                    typedCert.P1_DesignConstructInspect_1 = Engineer.FullName
+                    typedCert.P1_DesignConstructInspect_1_Sign_File = Engineer.SignatureFile
                 End If
 
 
                 ' With a single engineer, the company row fills Designer 1. The block below then
                 ' leaves Designer 1 alone whenever a company was found.
-                If c1.OneEngineer AndAlso Company IsNot Nothing Then
-                    c1.P2_Designer_1 = Company.Description
-                    c1.P2_Designer_1_address = GetAddress(Company)
-                    c1.P2_Designer_1_postcode = Company.PostCode
-                    c1.P2_Designer_1_tel = Company.Tel
-                    c1.P2_Designer_1_reg = Company.RegNo
+                If typedCert.OneEngineer AndAlso Company IsNot Nothing Then
+                    typedCert.P2_Designer_1 = Company.Description
+                    typedCert.P2_Designer_1_address = GetAddress(Company)
+                    typedCert.P2_Designer_1_postcode = Company.PostCode
+                    typedCert.P2_Designer_1_tel = Company.Tel
+                    typedCert.P2_Designer_1_reg = Company.RegNo
                 End If
 
                 If s IsNot Nothing Then
@@ -119,16 +119,16 @@ Partial Public Class UKForms
                     ' cases: when several engineers are used, or when no company row is available.
                     ' If that engineer or their company is not found, Designer 1 keeps whatever it
                     ' already held.
-                    If c1.OneEngineer = False Or Company Is Nothing Then
+                    If typedCert.OneEngineer = False Or Company Is Nothing Then
                         e = UKFormsSettings.getEngieer(s.DefaultDesignEngineer1)
                         If e IsNot Nothing Then
                             com = UKFormsSettings.getCompany(e.CompanyID)
                             If com IsNot Nothing Then
-                                c1.P2_Designer_1 = com.Description
-                                c1.P2_Designer_1_address = GetAddress(com)
-                                c1.P2_Designer_1_postcode = com.PostCode
-                                c1.P2_Designer_1_tel = com.Tel
-                                c1.P2_Designer_1_reg = com.RegNo
+                                typedCert.P2_Designer_1 = com.Description
+                                typedCert.P2_Designer_1_address = GetAddress(com)
+                                typedCert.P2_Designer_1_postcode = com.PostCode
+                                typedCert.P2_Designer_1_tel = com.Tel
+                                typedCert.P2_Designer_1_reg = com.RegNo
                             End If
                         End If
                     End If
@@ -140,11 +140,11 @@ Partial Public Class UKForms
                     If e IsNot Nothing Then
                         com = UKFormsSettings.getCompany(e.CompanyID)
                         If com IsNot Nothing Then
-                            c1.P2_Designer_2 = com.Description
-                            c1.P2_Designer_2_address = GetAddress(com)
-                            c1.P2_Designer_2_postcode = com.PostCode
-                            c1.P2_Designer_2_tel = com.Tel
-                            c1.P2_Designer_2_reg = com.RegNo
+                            typedCert.P2_Designer_2 = com.Description
+                            typedCert.P2_Designer_2_address = GetAddress(com)
+                            typedCert.P2_Designer_2_postcode = com.PostCode
+                            typedCert.P2_Designer_2_tel = com.Tel
+                            typedCert.P2_Designer_2_reg = com.RegNo
                         End If
                     End If
 
@@ -152,11 +152,11 @@ Partial Public Class UKForms
                     If e IsNot Nothing Then
                         com = UKFormsSettings.getCompany(e.CompanyID)
                         If com IsNot Nothing Then
-                            c1.P2_Construction = com.Description
-                            c1.P2_Construction_address = GetAddress(com)
-                            c1.P2_Construction_postcode = com.PostCode
-                            c1.P2_Construction_tel = com.Tel
-                            c1.P2_Construction_reg = com.RegNo
+                            typedCert.P2_Construction = com.Description
+                            typedCert.P2_Construction_address = GetAddress(com)
+                            typedCert.P2_Construction_postcode = com.PostCode
+                            typedCert.P2_Construction_tel = com.Tel
+                            typedCert.P2_Construction_reg = com.RegNo
                         End If
                     End If
 
@@ -166,11 +166,11 @@ Partial Public Class UKForms
                     If e IsNot Nothing Then
                         com = UKFormsSettings.getCompany(e.CompanyID)
                         If com IsNot Nothing Then
-                            c1.P2_Inspection = com.Description
-                            c1.P2_Inspection_address = GetAddress(com)
-                            c1.P2_Inspection_postcode = com.PostCode
-                            c1.P2_Inspection_tel = com.Tel
-                            c1.P2_Inspection_reg = com.RegNo
+                            typedCert.P2_Inspection = com.Description
+                            typedCert.P2_Inspection_address = GetAddress(com)
+                            typedCert.P2_Inspection_postcode = com.PostCode
+                            typedCert.P2_Inspection_tel = com.Tel
+                            typedCert.P2_Inspection_reg = com.RegNo
                         End If
                     End If
 
@@ -178,65 +178,65 @@ Partial Public Class UKForms
 
             ElseIf TypeOf c Is ElectricalInstallationConditionReport Then
 
-                Dim c1 As ElectricalInstallationConditionReport = c
+                Dim typedCert As ElectricalInstallationConditionReport = c
 
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
 
                 If Address IsNot Nothing Then
                     ' On the condition report, the site address goes into the occupier section
                     ' along with the occupier name.
-                    c1.P1_C_Occupier = Address.Occupier
-                    c1.P1_C_OccupierAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.P1_C_OccupierPostCode = Address.PostCode
+                    typedCert.P1_C_Occupier = Address.Occupier
+                    typedCert.P1_C_OccupierAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.P1_C_OccupierPostCode = Address.PostCode
                 End If
 
                 ' The engineer fills the inspection signatory here with no OneEngineer check,
                 ' unlike the installation certificate.
                 If Engineer IsNot Nothing Then
-                    c1.P2_G_InspectionName = Engineer.FullName
-                    c1.P2_G_InspectionPosition = Engineer.Title
-                    c1.P2_G_InspectionSignatureFile = Engineer.SignatureFile
+                    typedCert.P2_G_InspectionName = Engineer.FullName
+                    typedCert.P2_G_InspectionPosition = Engineer.Title
+                    typedCert.P2_G_InspectionSignatureFile = Engineer.SignatureFile
                 End If
 
                 If Company IsNot Nothing Then
-                    c1.P3_J_TradingTitle = Company.Description
-                    c1.P3_J_Address = GetAddress(Company)
-                    c1.P3_J_PostCode = Company.PostCode
-                    c1.P3_J_Tel = Company.Tel
-                    c1.P3_J_Reg = Company.RegNo
+                    typedCert.P3_J_TradingTitle = Company.Description
+                    typedCert.P3_J_Address = GetAddress(Company)
+                    typedCert.P3_J_PostCode = Company.PostCode
+                    typedCert.P3_J_Tel = Company.Tel
+                    typedCert.P3_J_Reg = Company.RegNo
                 End If
 
             ElseIf TypeOf c Is MinorWorksCertificate Then
 
-                Dim c1 As MinorWorksCertificate = c
+                Dim typedCert As MinorWorksCertificate = c
 
                 If Client IsNot Nothing Then
                     ' The client name is placed in front of the address in the same field,
                     ' separated by a space and a line break.
-                    c1.ClientAddress = Client.Description & " " & vbCrLf & GetAddress(Client)
-                    c1.ClientPostCode = Client.PostCode
+                    typedCert.ClientAddress = Client.Description & " " & vbCrLf & GetAddress(Client)
+                    typedCert.ClientPostCode = Client.PostCode
                 End If
 
                 If Address IsNot Nothing Then
-                    c1.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.InstallationPostCode = Address.PostCode
+                    typedCert.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.InstallationPostCode = Address.PostCode
                 End If
 
                 If Engineer IsNot Nothing Then
-                    c1.Inspection_Name = Engineer.FullName
-                    c1.Inspection_Position = Engineer.Title
-                    c1.Inspection_SignatureFile = Engineer.SignatureFile
+                    typedCert.Inspection_Name = Engineer.FullName
+                    typedCert.Inspection_Position = Engineer.Title
+                    typedCert.Inspection_SignatureFile = Engineer.SignatureFile
                 End If
 
                 If Company IsNot Nothing Then
-                    c1.Inspection_OnBehalfOf = Company.Description
-                    c1.Inspection_Reg = Company.RegNo
-                    c1.Inspection_Address = GetAddress(Company)
-                    c1.Inspection_PostCode = Company.PostCode
+                    typedCert.Inspection_OnBehalfOf = Company.Description
+                    typedCert.Inspection_Reg = Company.RegNo
+                    typedCert.Inspection_Address = GetAddress(Company)
+                    typedCert.Inspection_PostCode = Company.PostCode
 
                 End If
 
@@ -245,249 +245,249 @@ Partial Public Class UKForms
                 ' set from the settings above.
                 c.Color = GlobalData.UKFormsFAColor
 
-                Dim c1 As FireAlarm4_DeviceList = c
+                Dim typedCert As FireAlarm4_DeviceList = c
 
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
                 If Address IsNot Nothing Then
-                    c1.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.InstallationPostCode = Address.PostCode
+                    typedCert.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.InstallationPostCode = Address.PostCode
                 End If
 
                 If Engineer IsNot Nothing Then
-                    c1.Contractor_Name = Engineer.FullName
-                    c1.Contractor_Position = Engineer.Title
-                    c1.Contractor_SignatureFile = Engineer.SignatureFile
+                    typedCert.Contractor_Name = Engineer.FullName
+                    typedCert.Contractor_Position = Engineer.Title
+                    typedCert.Contractor_SignatureFile = Engineer.SignatureFile
                 End If
                 If Company IsNot Nothing Then
-                    c1.Construction = Company.Description
-                    c1.Construction_reg = Company.RegNo
-                    c1.Construction_address = GetAddress(Company)
-                    c1.Construction_postcode = Company.PostCode
-                    c1.Construction_tel = Company.Tel
+                    typedCert.Construction = Company.Description
+                    typedCert.Construction_reg = Company.RegNo
+                    typedCert.Construction_address = GetAddress(Company)
+                    typedCert.Construction_postcode = Company.PostCode
+                    typedCert.Construction_tel = Company.Tel
                 End If
             ElseIf TypeOf c Is FireAlarm5_Inspection Then
                 c.Color = GlobalData.UKFormsFAColor
 
-                Dim c1 As FireAlarm5_Inspection = c
+                Dim typedCert As FireAlarm5_Inspection = c
 
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
                 If Address IsNot Nothing Then
-                    c1.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.InstallationPostCode = Address.PostCode
+                    typedCert.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.InstallationPostCode = Address.PostCode
                 End If
 
                 ' This inspection form uses no engineer details. Only client, address and company
                 ' fields are filled.
                 If Company IsNot Nothing Then
-                    c1.Construction = Company.Description
-                    c1.Construction_reg = Company.RegNo
-                    c1.Construction_address = GetAddress(Company)
-                    c1.Construction_postcode = Company.PostCode
-                    c1.Construction_tel = Company.Tel
+                    typedCert.Construction = Company.Description
+                    typedCert.Construction_reg = Company.RegNo
+                    typedCert.Construction_address = GetAddress(Company)
+                    typedCert.Construction_postcode = Company.PostCode
+                    typedCert.Construction_tel = Company.Tel
                 End If
             ElseIf TypeOf c Is FireAlarm8_Verification Then
                 c.Color = GlobalData.UKFormsFAColor
 
-                Dim c1 As FireAlarm8_Verification = c
+                Dim typedCert As FireAlarm8_Verification = c
 
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
                 If Address IsNot Nothing Then
-                    c1.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.InstallationPostCode = Address.PostCode
+                    typedCert.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.InstallationPostCode = Address.PostCode
                 End If
 
                 If Engineer IsNot Nothing Then
-                    c1.Accept_name = Engineer.FullName
-                    c1.Accept_possition = Engineer.Title
-                    c1.Accept_Sign_File = Engineer.SignatureFile
+                    typedCert.Accept_name = Engineer.FullName
+                    typedCert.Accept_possition = Engineer.Title
+                    typedCert.Accept_Sign_File = Engineer.SignatureFile
                 End If
                 If Company IsNot Nothing Then
-                    c1.Construction = Company.Description
-                    c1.Construction_reg = Company.RegNo
-                    c1.Construction_address = GetAddress(Company)
-                    c1.Construction_postcode = Company.PostCode
-                    c1.Construction_tel = Company.Tel
+                    typedCert.Construction = Company.Description
+                    typedCert.Construction_reg = Company.RegNo
+                    typedCert.Construction_address = GetAddress(Company)
+                    typedCert.Construction_postcode = Company.PostCode
+                    typedCert.Construction_tel = Company.Tel
                 End If
             ElseIf TypeOf c Is FireAlarm9_Extinguishers Then
                 c.Color = GlobalData.UKFormsFAColor
 
-                Dim c1 As FireAlarm9_Extinguishers = c
+                Dim typedCert As FireAlarm9_Extinguishers = c
 
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
                 If Address IsNot Nothing Then
-                    c1.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.InstallationPostCode = Address.PostCode
+                    typedCert.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.InstallationPostCode = Address.PostCode
                 End If
 
                 If Engineer IsNot Nothing Then
-                    c1.Contractor_Name = Engineer.FullName
-                    c1.Contractor_Position = Engineer.Title
-                    c1.Contractor_SignatureFile = Engineer.SignatureFile
+                    typedCert.Contractor_Name = Engineer.FullName
+                    typedCert.Contractor_Position = Engineer.Title
+                    typedCert.Contractor_SignatureFile = Engineer.SignatureFile
                 End If
                 If Company IsNot Nothing Then
-                    c1.Construction = Company.Description
-                    c1.Construction_reg = Company.RegNo
-                    c1.Construction_address = GetAddress(Company)
-                    c1.Construction_postcode = Company.PostCode
-                    c1.Construction_tel = Company.Tel
+                    typedCert.Construction = Company.Description
+                    typedCert.Construction_reg = Company.RegNo
+                    typedCert.Construction_address = GetAddress(Company)
+                    typedCert.Construction_postcode = Company.PostCode
+                    typedCert.Construction_tel = Company.Tel
                 End If
             ElseIf TypeOf c Is FireAlarm10_Dwelling Then
                 c.Color = GlobalData.UKFormsFAColor
 
-                Dim c1 As FireAlarm10_Dwelling = c
+                Dim typedCert As FireAlarm10_Dwelling = c
 
                 ' The field groups here are filled in a different order from the other forms. Each
                 ' group writes separate fields, so the order has no effect.
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
                 If Engineer IsNot Nothing Then
-                    c1.Accept_name = Engineer.FullName
-                    c1.Accept_possition = Engineer.Title
-                    c1.Accept_Sign_File = Engineer.SignatureFile
+                    typedCert.Accept_name = Engineer.FullName
+                    typedCert.Accept_possition = Engineer.Title
+                    typedCert.Accept_Sign_File = Engineer.SignatureFile
                 End If
                 If Address IsNot Nothing Then
-                    c1.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.InstallationPostCode = Address.PostCode
+                    typedCert.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.InstallationPostCode = Address.PostCode
                 End If
                 If Company IsNot Nothing Then
-                    c1.Construction = Company.Description
-                    c1.Construction_reg = Company.RegNo
-                    c1.Construction_address = GetAddress(Company)
-                    c1.Construction_postcode = Company.PostCode
-                    c1.Construction_tel = Company.Tel
+                    typedCert.Construction = Company.Description
+                    typedCert.Construction_reg = Company.RegNo
+                    typedCert.Construction_address = GetAddress(Company)
+                    typedCert.Construction_postcode = Company.PostCode
+                    typedCert.Construction_tel = Company.Tel
                 End If
             ElseIf TypeOf c Is FireAlarm7_Modification Then
                 c.Color = GlobalData.UKFormsFAColor
 
-                Dim c1 As FireAlarm7_Modification = c
+                Dim typedCert As FireAlarm7_Modification = c
 
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
                 If Address IsNot Nothing Then
-                    c1.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.InstallationPostCode = Address.PostCode
+                    typedCert.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.InstallationPostCode = Address.PostCode
                 End If
 
                 If Engineer IsNot Nothing Then
-                    c1.Accept_name = Engineer.FullName
-                    c1.Accept_possition = Engineer.Title
-                    c1.Accept_Sign_File = Engineer.SignatureFile
+                    typedCert.Accept_name = Engineer.FullName
+                    typedCert.Accept_possition = Engineer.Title
+                    typedCert.Accept_Sign_File = Engineer.SignatureFile
                 End If
                 If Company IsNot Nothing Then
-                    c1.Construction = Company.Description
-                    c1.Construction_reg = Company.RegNo
-                    c1.Construction_address = GetAddress(Company)
-                    c1.Construction_postcode = Company.PostCode
-                    c1.Construction_tel = Company.Tel
+                    typedCert.Construction = Company.Description
+                    typedCert.Construction_reg = Company.RegNo
+                    typedCert.Construction_address = GetAddress(Company)
+                    typedCert.Construction_postcode = Company.PostCode
+                    typedCert.Construction_tel = Company.Tel
                 End If
             ElseIf TypeOf c Is EmergencyLighting1_Small Then
                 ' Emergency lighting forms take the global emergency lighting colour in place of
                 ' the settings colour.
                 c.Color = GlobalData.UKFormsELColor
 
-                Dim c1 As EmergencyLighting1_Small = c
+                Dim typedCert As EmergencyLighting1_Small = c
 
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
                 If Address IsNot Nothing Then
-                    c1.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.InstallationPostCode = Address.PostCode
+                    typedCert.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.InstallationPostCode = Address.PostCode
                 End If
 
                 If Engineer IsNot Nothing Then
-                    c1.Accept_name = Engineer.FullName
-                    c1.Accept_possition = Engineer.Title
-                    c1.Accept_Sign_File = Engineer.SignatureFile
+                    typedCert.Accept_name = Engineer.FullName
+                    typedCert.Accept_possition = Engineer.Title
+                    typedCert.Accept_Sign_File = Engineer.SignatureFile
                 End If
                 If Company IsNot Nothing Then
-                    c1.Construction = Company.Description
-                    c1.Construction_reg = Company.RegNo
-                    c1.Construction_address = GetAddress(Company)
-                    c1.Construction_postcode = Company.PostCode
-                    c1.Construction_tel = Company.Tel
+                    typedCert.Construction = Company.Description
+                    typedCert.Construction_reg = Company.RegNo
+                    typedCert.Construction_address = GetAddress(Company)
+                    typedCert.Construction_postcode = Company.PostCode
+                    typedCert.Construction_tel = Company.Tel
                 End If
             ElseIf TypeOf c Is EmergencyLighting3_Inspection Then
                 c.Color = GlobalData.UKFormsELColor
 
-                Dim c1 As EmergencyLighting3_Inspection = c
+                Dim typedCert As EmergencyLighting3_Inspection = c
 
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
                 If Address IsNot Nothing Then
-                    c1.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.InstallationPostCode = Address.PostCode
+                    typedCert.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.InstallationPostCode = Address.PostCode
                 End If
 
                 If Engineer IsNot Nothing Then
-                    c1.Accept_name = Engineer.FullName
-                    c1.Accept_possition = Engineer.Title
-                    c1.Accept_Sign_File = Engineer.SignatureFile
+                    typedCert.Accept_name = Engineer.FullName
+                    typedCert.Accept_possition = Engineer.Title
+                    typedCert.Accept_Sign_File = Engineer.SignatureFile
                 End If
                 If Company IsNot Nothing Then
-                    c1.Construction = Company.Description
-                    c1.Construction_reg = Company.RegNo
-                    c1.Construction_address = GetAddress(Company)
-                    c1.Construction_postcode = Company.PostCode
-                    c1.Construction_tel = Company.Tel
+                    typedCert.Construction = Company.Description
+                    typedCert.Construction_reg = Company.RegNo
+                    typedCert.Construction_address = GetAddress(Company)
+                    typedCert.Construction_postcode = Company.PostCode
+                    typedCert.Construction_tel = Company.Tel
                 End If
             ElseIf TypeOf c Is EmergencyLighting4_Large Then
                 c.Color = GlobalData.UKFormsELColor
 
-                Dim c1 As EmergencyLighting4_Large = c
+                Dim typedCert As EmergencyLighting4_Large = c
 
                 If Client IsNot Nothing Then
-                    c1.P1_Client = Client.Description
-                    c1.P1_ClientAddress = GetAddress(Client)
-                    c1.P1_ClientPostCode = Client.PostCode
+                    typedCert.P1_Client = Client.Description
+                    typedCert.P1_ClientAddress = GetAddress(Client)
+                    typedCert.P1_ClientPostCode = Client.PostCode
                 End If
                 If Address IsNot Nothing Then
-                    c1.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
-                    c1.InstallationPostCode = Address.PostCode
+                    typedCert.InstallationAddress = Address.Installation & " " & vbCrLf & GetAddress(Address)
+                    typedCert.InstallationPostCode = Address.PostCode
                 End If
 
                 If Engineer IsNot Nothing Then
-                    c1.Accept_name = Engineer.FullName
-                    c1.Accept_possition = Engineer.Title
-                    c1.Accept_Sign_File = Engineer.SignatureFile
+                    typedCert.Accept_name = Engineer.FullName
+                    typedCert.Accept_possition = Engineer.Title
+                    typedCert.Accept_Sign_File = Engineer.SignatureFile
                 End If
                 If Company IsNot Nothing Then
-                    c1.Construction = Company.Description
-                    c1.Construction_reg = Company.RegNo
-                    c1.Construction_address = GetAddress(Company)
-                    c1.Construction_postcode = Company.PostCode
-                    c1.Construction_tel = Company.Tel
+                    typedCert.Construction = Company.Description
+                    typedCert.Construction_reg = Company.RegNo
+                    typedCert.Construction_address = GetAddress(Company)
+                    typedCert.Construction_postcode = Company.PostCode
+                    typedCert.Construction_tel = Company.Tel
                 End If
                 ' Among the forms in this chain, only the large emergency lighting form receives
                 ' test instrument defaults. The call comes after the contractor fields are set.
-                SetTestInsutrumentDefaultSettings(c1, s, Nothing, False)
+                SetTestInsutrumentDefaultSettings(typedCert, s, Nothing, False)
 
             ElseIf TypeOf c Is FireAlarm1_Acceptance Then
                 ' These fire alarm forms receive only the colour. Client, address, engineer and
