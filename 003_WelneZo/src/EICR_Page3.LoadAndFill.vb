@@ -11,69 +11,69 @@ Partial Public Class EICR_Page3
     ''' </summary>
     Public Sub FillFromProject()
         'get data from first sub-distribute board (db)
-        Dim db1 As db = Nothing
+        Dim firstBoard As db = Nothing
         Dim s As supply = Functions._ActiveMain().ActiveSupply
         If s IsNot Nothing Then
-            If s.Nodes.Count > 0 Then db1 = s.Nodes(0)
+            If s.Nodes.Count > 0 Then firstBoard = s.Nodes(0)
         End If
 
-        If db1 Is Nothing = False Then
+        If firstBoard Is Nothing = False Then
             ' Ib is a current, which is why the amperes option is ticked. For example, 63.456
             ' becomes 63.46.
-            TextEditMaxDemand.Text = Math.Round(db1.Ib, 2)
+            TextEditMaxDemand.Text = Math.Round(firstBoard.Ib, 2)
             RadioButtonMaxDemandInAmperes.Checked = True
 
             'bsen
-            If db1.useIncomerSC = True Or db1.useIncomerEarth = True Or db1.use_isolating_switch = True Then
+            If firstBoard.useIncomerSC = True Or firstBoard.useIncomerEarth = True Or firstBoard.use_isolating_switch = True Then
                 ' Poles start from _CPDPoles and may be overridden below. P3 is checked after P5,
                 ' so if both flags are set the result is "3".
-                ComboBoxEditMainSwitchPoles.Text = db1._CPDPoles
+                ComboBoxEditMainSwitchPoles.Text = firstBoard._CPDPoles
                 ' The incomer device takes precedence over an incomer RCD, and an incomer RCD
                 ' takes precedence over an isolating switch. Only one branch fills the BS(EN),
                 ' rating, setting and voltage fields.
-                If db1.useIncomerSC = True Then
-                    If db1.DeviceInIncomerSC.P5 = True Then ComboBoxEditMainSwitchPoles.Text = "5"
-                    If db1.DeviceInIncomerSC.P3 = True Then ComboBoxEditMainSwitchPoles.Text = "3"
-                    ComboBoxEditMainSwitchBSEN.Text = db1.DeviceInIncomerSC.DeviceFamelyParent.Compliance
-                    TextEditMainSwitchRating.Text = db1.DeviceInIncomerSC.getEffectiveRating(db1.DeviceSettingsIncomer)
-                    TextEditMainSwitchSetting.Text = db1.IncomerInn
-                    If db1.DeviceInIncomerSC.BreakingCapacityPoints.Count > 0 Then
+                If firstBoard.useIncomerSC = True Then
+                    If firstBoard.DeviceInIncomerSC.P5 = True Then ComboBoxEditMainSwitchPoles.Text = "5"
+                    If firstBoard.DeviceInIncomerSC.P3 = True Then ComboBoxEditMainSwitchPoles.Text = "3"
+                    ComboBoxEditMainSwitchBSEN.Text = firstBoard.DeviceInIncomerSC.DeviceFamelyParent.Compliance
+                    TextEditMainSwitchRating.Text = firstBoard.DeviceInIncomerSC.getEffectiveRating(firstBoard.DeviceSettingsIncomer)
+                    TextEditMainSwitchSetting.Text = firstBoard.IncomerInn
+                    If firstBoard.DeviceInIncomerSC.BreakingCapacityPoints.Count > 0 Then
                         ' The voltage comes from the first breaking-capacity point, and "415" is
                         ' shown as "415/240". Without any points, the board voltage is used
                         ' instead.
-                        TextEditMainSwitchVoltage.Text = db1.DeviceInIncomerSC.BreakingCapacityPoints(0).Volts
+                        TextEditMainSwitchVoltage.Text = firstBoard.DeviceInIncomerSC.BreakingCapacityPoints(0).Volts
                         If TextEditMainSwitchVoltage.Text = "415" Then TextEditMainSwitchVoltage.Text = "415/240"
                     Else
-                        If db1.type = 3 Then
+                        If firstBoard.type = 3 Then
                             ' Math.Round with no digits gives a whole number and rounds halves to
                             ' even, so 400.5 gives 400.
-                            TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsThreePhase)
+                            TextEditMainSwitchVoltage.Text = Math.Round(firstBoard.VoltsThreePhase)
                         Else
-                            TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsPhase)
+                            TextEditMainSwitchVoltage.Text = Math.Round(firstBoard.VoltsPhase)
                         End If
                     End If
                 Else
-                    If db1.useIncomerEarth = True Then
-                        ComboBoxEditMainSwitchBSEN.Text = db1.DeviceInIncomerRCD.DeviceFamelyParent.Compliance
-                        TextEditMainSwitchRating.Text = db1.IncomerInn_RCD
+                    If firstBoard.useIncomerEarth = True Then
+                        ComboBoxEditMainSwitchBSEN.Text = firstBoard.DeviceInIncomerRCD.DeviceFamelyParent.Compliance
+                        TextEditMainSwitchRating.Text = firstBoard.IncomerInn_RCD
                         ' An RCD incomer has no setting here, so any earlier setting is cleared.
                         TextEditMainSwitchSetting.Text = ""
-                        If db1.type = 3 Then
-                            TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsThreePhase)
+                        If firstBoard.type = 3 Then
+                            TextEditMainSwitchVoltage.Text = Math.Round(firstBoard.VoltsThreePhase)
                         Else
-                            TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsPhase)
+                            TextEditMainSwitchVoltage.Text = Math.Round(firstBoard.VoltsPhase)
                         End If
                     Else
-                        If db1.use_isolating_switch = True Then
+                        If firstBoard.use_isolating_switch = True Then
                             ComboBoxEditMainSwitchBSEN.Text = "BS EN 60947-3"
-                            TextEditMainSwitchRating.Text = db1._isolating_switch_ampare
+                            TextEditMainSwitchRating.Text = firstBoard._isolating_switch_ampare
                             ' As with the RCD incomer, an isolating switch has no setting, so the
                             ' field is cleared.
                             TextEditMainSwitchSetting.Text = ""
-                            If db1.type = 3 Then
-                                TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsThreePhase)
+                            If firstBoard.type = 3 Then
+                                TextEditMainSwitchVoltage.Text = Math.Round(firstBoard.VoltsThreePhase)
                             Else
-                                TextEditMainSwitchVoltage.Text = Math.Round(db1.VoltsPhase)
+                                TextEditMainSwitchVoltage.Text = Math.Round(firstBoard.VoltsPhase)
                             End If
                         End If
                     End If
@@ -83,16 +83,16 @@ Partial Public Class EICR_Page3
 
 
             'supply conductor:
-            If db1.HideConductor = False Then
+            If firstBoard.HideConductor = False Then
                 ' Any material other than cs_copper is shown as Aluminium.
-                If db1.cable_element = enumElementType.Copper Then
+                If firstBoard.cable_element = enumElementType.Copper Then
                     ComboBoxEditSupplyConductorMaterial.Text = "Copper"
                 Else
                     ComboBoxEditSupplyConductorMaterial.Text = "Aluminium"
                 End If
-                ComboBoxEditSupplyConductorCSA.Text = db1.s1
+                ComboBoxEditSupplyConductorCSA.Text = firstBoard.s1
             Else
-                ' s cannot be Nothing here, because db1 is only set when s exists. If the
+                ' s cannot be Nothing here, because firstBoard is only set when s exists. If the
                 ' conductor is hidden and there are no meter tails, material and CSA keep whatever
                 ' they held before.
                 If s.usemeterTails2 = True Then
@@ -102,28 +102,28 @@ Partial Public Class EICR_Page3
             End If
 
             'rcd type and mA
-            If db1.useIncomerEarth = True Then
-                ComboBoxEditMainSwitchRCDType.Text = db1.incomer_rcd_classification_type
-                ComboBoxEditMainSwitchRCDIdn.Text = Math.Round(db1.IncomerIDn_RCD, 2)
-                If db1.DeviceInIncomerRCD.RCD_Adjustable = True Then
+            If firstBoard.useIncomerEarth = True Then
+                ComboBoxEditMainSwitchRCDType.Text = firstBoard.incomer_rcd_classification_type
+                ComboBoxEditMainSwitchRCDIdn.Text = Math.Round(firstBoard.IncomerIDn_RCD, 2)
+                If firstBoard.DeviceInIncomerRCD.RCD_Adjustable = True Then
                     ' The adjustable delay is stored in seconds, so 0.3 s is shown as 300 ms.
-                    MainSwitchRCDmS.Text = db1.IncomerRCDAdjustableSec * 1000
+                    MainSwitchRCDmS.Text = firstBoard.IncomerRCDAdjustableSec * 1000
                 Else
                     ' The trip time is computed at Ief in seconds and shown in ms to two decimals,
                     ' so 0.04012 s becomes 40.12.
-                    MainSwitchRCDmS.Text = Math.Round(Electrical2OMeditionPDFunctions.getRCDTime(db1.DeviceInIncomerRCD, db1.Ief, Nothing) * 1000, 2)
+                    MainSwitchRCDmS.Text = Math.Round(Electrical2OMeditionPDFunctions.getRCDTime(firstBoard.DeviceInIncomerRCD, firstBoard.Ief, Nothing) * 1000, 2)
                 End If
             Else
                 ' The board's own RCD is reported as the main RCD only when its conductor is
                 ' hidden. With no incomer RCD and no such RCD, the three RCD fields are cleared so
                 ' old values don't survive a refill.
-                If db1.HideConductor = True AndAlso db1.use_rcd = True Then
-                    ComboBoxEditMainSwitchRCDType.Text = db1.rcd_classification_type
-                    ComboBoxEditMainSwitchRCDIdn.Text = Math.Round(db1.IDn_RCD, 2)
-                    If db1.DeviceInRCD.RCD_Adjustable = True Then
-                        MainSwitchRCDmS.Text = db1.RCDAdjustableSec * 1000
+                If firstBoard.HideConductor = True AndAlso firstBoard.use_rcd = True Then
+                    ComboBoxEditMainSwitchRCDType.Text = firstBoard.rcd_classification_type
+                    ComboBoxEditMainSwitchRCDIdn.Text = Math.Round(firstBoard.IDn_RCD, 2)
+                    If firstBoard.DeviceInRCD.RCD_Adjustable = True Then
+                        MainSwitchRCDmS.Text = firstBoard.RCDAdjustableSec * 1000
                     Else
-                        MainSwitchRCDmS.Text = Math.Round(Electrical2OMeditionPDFunctions.getRCDTime(db1.DeviceInRCD, db1.Ief, Nothing) * 1000, 2)
+                        MainSwitchRCDmS.Text = Math.Round(Electrical2OMeditionPDFunctions.getRCDTime(firstBoard.DeviceInRCD, firstBoard.Ief, Nothing) * 1000, 2)
                     End If
                 Else
                     ComboBoxEditMainSwitchRCDType.Text = ""
@@ -133,12 +133,12 @@ Partial Public Class EICR_Page3
             End If
 
             'supply settings
-            If db1.useCPD = True Then
-                ExtraSupplySettings1.TextEditSupplyBSEN.Text = db1.DeviceInSC.DeviceFamelyParent.Compliance
-                Dim is_mcb As Boolean = db1.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.mcb
-                ExtraSupplySettings1.TextEditSupplyPDType.Text = db1.DeviceInSC.MCBCurveType
-                ExtraSupplySettings1.TextEditSupplyPDRating.Text = db1.DeviceInSC.getEffectiveRating(db1.DeviceSettings)
-                ExtraSupplySettings1.TextEditSupplyPDkA.Text = db1.protection_KA
+            If firstBoard.useCPD = True Then
+                ExtraSupplySettings1.TextEditSupplyBSEN.Text = firstBoard.DeviceInSC.DeviceFamelyParent.Compliance
+                Dim is_mcb As Boolean = firstBoard.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.mcb
+                ExtraSupplySettings1.TextEditSupplyPDType.Text = firstBoard.DeviceInSC.MCBCurveType
+                ExtraSupplySettings1.TextEditSupplyPDRating.Text = firstBoard.DeviceInSC.getEffectiveRating(firstBoard.DeviceSettings)
+                ExtraSupplySettings1.TextEditSupplyPDkA.Text = firstBoard.protection_KA
             End If
         End If
 
