@@ -814,9 +814,9 @@ found:
 
                 settings.Add(digitalRelayResult)
 
-                Dim c1 = New DeviceIn.DeviceSettingContainer(settings, "Overcurrent Curve " & i, Dev, i, False)
+                Dim settingContainer = New DeviceIn.DeviceSettingContainer(settings, "Overcurrent Curve " & i, Dev, i, False)
 
-                digitlasettingsList.Add(c1)
+                digitlasettingsList.Add(settingContainer)
             Next
             If Dev.DeviceFamelyParent.DigitalRelayEFCurveNum > 0 Then
 
@@ -857,8 +857,8 @@ found:
                     End If
                     settingsef.Add(digitalRelayResult)
 
-                    Dim c1 = New DeviceIn.DeviceSettingContainer(settingsef, "Earth Fault Curve " & i, Dev, i, False)
-                    digitlasettingsList.Add(c1)
+                    Dim settingContainer = New DeviceIn.DeviceSettingContainer(settingsef, "Earth Fault Curve " & i, Dev, i, False)
+                    digitlasettingsList.Add(settingContainer)
                 Next
             End If
             Dim tolerance = Dev.DeviceFamelyParent.RelayToleranceDefault()
