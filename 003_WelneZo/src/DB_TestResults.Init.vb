@@ -174,9 +174,9 @@ Partial Public Class DB_TestResults
     Public Sub SetCertificate(c As CertificateBase)
         ' These two bands are hidden below by setting VisibleIndex to -1, so their current
         ' positions are captured first and restored only for a BS7909_G1 certificate.
-        Dim ct As Integer = ConductedT.VisibleIndex
+        Dim conductedIndex As Integer = ConductedT.VisibleIndex
         ConductedT.VisibleIndex = -1
-        Dim o As Integer = Other.VisibleIndex
+        Dim otherIndex As Integer = Other.VisibleIndex
         Other.VisibleIndex = -1
         Final_Circuit.Visible = False
         Fixed.Visible = False
@@ -195,8 +195,8 @@ Partial Public Class DB_TestResults
             ButtonObservations.Visible = True
             GeneralLIMitationToolStripMenuItem.Visible = True
         ElseIf TypeOf c Is BS7909_G1 Then
-            ConductedT.VisibleIndex = ct
-            Other.VisibleIndex = o
+            ConductedT.VisibleIndex = conductedIndex
+            Other.VisibleIndex = otherIndex
             ConductedT.Visible = True
             Other.Visible = True
             Fixed.Visible = True
