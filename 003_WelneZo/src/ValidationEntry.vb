@@ -158,12 +158,12 @@ Public Class ValidationEntry
             Return True
         End If
 
-        Dim c1 As Control
+        Dim fieldControl As Control
         Dim c As Control = Page
         If Me.Field IsNot Nothing AndAlso TypeOf Me.Field Is Control Then
-            c1 = Me.Field
-            c = c1.Parent
-            If Not c1.Enabled Then Return False
+            fieldControl = Me.Field
+            c = fieldControl.Parent
+            If Not fieldControl.Enabled Then Return False
         End If
 
         ' Walks up to the certificate form, selecting every tab page on the way so that nested tab
@@ -174,17 +174,17 @@ Public Class ValidationEntry
             If TypeOf c Is TabNavigationPage Then
                 Dim T As TabNavigationPage = c
                 CType(c.Parent, TabPane).SelectedPage = c
-                If c1 IsNot Nothing Then
-                    T.ScrollControlIntoView(c1)
+                If fieldControl IsNot Nothing Then
+                    T.ScrollControlIntoView(fieldControl)
                 End If
             End If
 
             c = c.Parent
         End While
-        If Not c1 Is Nothing Then
+        If Not fieldControl Is Nothing Then
             ' This is checked after the tabs are selected, since a control on a hidden tab page
             ' reports Visible as False.
-            Return c1.Visible AndAlso c1.Enabled
+            Return fieldControl.Visible AndAlso fieldControl.Enabled
         ElseIf Me.DB_TestResults IsNot Nothing OrElse Me.ScheduleEIC IsNot Nothing OrElse Me.ScheduleEICR IsNot Nothing Then
             Return True
         Else
