@@ -137,10 +137,10 @@ Partial Public Class MinorWorks_Page_22
             End If
         End If
 
-        Dim d2 As Double
+        Dim ratingValue As Double
         ' The table path needs a rating that parses as a number and a non-empty BS EN. Either one
         ' failing shows the warning and leaves the box unchanged.
-        If Double.TryParse(PD_Rating.Text, d2) AndAlso PD_BSEN.Text.Length > 0 Then
+        If Double.TryParse(PD_Rating.Text, ratingValue) AndAlso PD_BSEN.Text.Length > 0 Then
             Using b As New MWMaxZsMaxTime
             If b.ShowDialog(Me) = DialogResult.OK Then
 
@@ -150,7 +150,7 @@ Partial Public Class MinorWorks_Page_22
                 End If
                 ' If the dialog's first radio button is checked, 0.4 is passed as the last
                 ' argument; any other choice passes 5. PD_Type is passed even when it is empty.
-                Dim maxZs As Double = DBRow.getBSENMaxZs(d2, PD_BSEN.Text, PD_Type.Text, If(b.RadioButton1.Checked, 0.4, 5))
+                Dim maxZs As Double = DBRow.getBSENMaxZs(ratingValue, PD_BSEN.Text, PD_Type.Text, If(b.RadioButton1.Checked, 0.4, 5))
                 ' The table path applies only the percentage factor. It does not apply the 0.95
                 ' reduction and does not round. For example, a table value of 1.37 at 80% is shown
                 ' as 1.096, while the design-element path would show 1.04 for the same starting
