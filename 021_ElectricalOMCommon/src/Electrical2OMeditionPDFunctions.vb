@@ -392,7 +392,7 @@ Public Module Electrical2OMeditionPDFunctions
                         If supply.EACProtectionDeviceIn IsNot Nothing Then
                             If supply.UseCurrentLimitngEACProtection OrElse forCurvesViewer Then
                                 If supply.EACProtectionDeviceIn.HasCurrentLimitingCurve Then
-                                    limitedIcu = Electrical2OMeditionPDFunctions.getLimitCurrent(supply.EACProtectionDeviceIn, originalFault, volsStep, ConvertToRMS, If(supply.z_parallel.IsZero(), supply.Re_circuit, supply.z_parallel.Real), If(supply.z_parallel.IsZero(), supply.Xe_circuit * activeSupply.FreqXMultiplier, CType(supply.z_parallel.Imaginary, Double)), CType(supply, supply)._TransformerDC, supply.Icu_from_device(), limitedFromEAC)
+                                    limitedIcu = Electrical2OMeditionPDFunctions.getLimitCurrent(supply.EACProtectionDeviceIn, originalFault, volsStep, ConvertToRMS, If(supply.z_parallel.IsZero(), supply.Re_circuit, supply.z_parallel.Real), If(supply.z_parallel.IsZero(), supply.Xe_circuit * activeSupply.FreqXMultiplier, CType(supply.z_parallel.Imaginary, Double)), supply._TransformerDC, supply.Icu_from_device(), limitedFromEAC)
                                     ' Outside the viewer, any device with a limiting curve counts
                                     ' as limiting whatever getLimitCurrent reports. In the viewer,
                                     ' the returned flag decides.
