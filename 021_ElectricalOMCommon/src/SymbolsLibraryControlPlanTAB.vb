@@ -222,7 +222,7 @@ Public Class SymbolsLibraryControlPlanTAB
         Dim mynewitem As ListViewItem = CType(dragIndex.Clone(), ListViewItem)
         ' The copy keeps the same block as Tag, so the list and the block table still refer to one
         ' vdBlock.
-        mynewitem.Tag = CType(blk, vdBlock)
+        mynewitem.Tag = blk
 
         ' Insert a copy of the dragged item at the target index.
         ' A copy must be inserted before the original item is removed
