@@ -300,17 +300,17 @@ Partial Public Class CertificateForm
         For Each ctrl As Control In _certificate_control.Controls
             If TypeOf (ctrl) Is DevExpress.XtraBars.Navigation.TabPane Then
                 For Each np As DevExpress.XtraBars.Navigation.TabNavigationPage In DirectCast(ctrl, DevExpress.XtraBars.Navigation.TabPane).Pages
-                    For Each c1 As Control In np.Controls
+                    For Each pagePanel As Control In np.Controls
                         ' For ordinary panels, the lock is applied to the panel's children, not to
                         ' the panel itself. The four listed types are skipped here because they
                         ' handle the lock their own way below.
-                        If TypeOf (c1) Is DB_TestResults = False AndAlso TypeOf (c1) Is ScheduleOfInspectionItems = False AndAlso TypeOf (c1) Is ScheduleOfInspectionItemsCondition = False AndAlso TypeOf (c1) Is EICR_Observations_26 = False Then
-                            For Each c2 As Control In c1.Controls
-                                c2.Enabled = Not c.IsLocked
+                        If TypeOf (pagePanel) Is DB_TestResults = False AndAlso TypeOf (pagePanel) Is ScheduleOfInspectionItems = False AndAlso TypeOf (pagePanel) Is ScheduleOfInspectionItemsCondition = False AndAlso TypeOf (pagePanel) Is EICR_Observations_26 = False Then
+                            For Each panelChild As Control In pagePanel.Controls
+                                panelChild.Enabled = Not c.IsLocked
                             Next
                         End If
-                        If TypeOf (c1) Is EICR_Observations_26 Then
-                            Dim eo As EICR_Observations_26 = CType(c1, EICR_Observations_26)
+                        If TypeOf (pagePanel) Is EICR_Observations_26 Then
+                            Dim eo As EICR_Observations_26 = CType(pagePanel, EICR_Observations_26)
                             eo.Inspector_2_Sing.Enabled = Not c.IsLocked
                             eo.Observations1.GridView1.OptionsBehavior.ReadOnly = c.IsLocked
                             For Each t In eo.ToolStrip1.Items
@@ -323,14 +323,14 @@ Partial Public Class CertificateForm
 
                         End If
                         ' DB_TestResults sets its own toolbar and gets no lock flag from here.
-                        If TypeOf (c1) Is DB_TestResults Then
-                            CType(c1, DB_TestResults).SetToolbar()
+                        If TypeOf (pagePanel) Is DB_TestResults Then
+                            CType(pagePanel, DB_TestResults).SetToolbar()
 
-                        ElseIf TypeOf (c1) Is ScheduleOfInspectionItems Then
-                            CType(c1, ScheduleOfInspectionItems).SetStatus(c.IsLocked)
+                        ElseIf TypeOf (pagePanel) Is ScheduleOfInspectionItems Then
+                            CType(pagePanel, ScheduleOfInspectionItems).SetStatus(c.IsLocked)
 
-                        ElseIf TypeOf (c1) Is ScheduleOfInspectionItemsCondition Then
-                            CType(c1, ScheduleOfInspectionItemsCondition).SetStatus(c.IsLocked)
+                        ElseIf TypeOf (pagePanel) Is ScheduleOfInspectionItemsCondition Then
+                            CType(pagePanel, ScheduleOfInspectionItemsCondition).SetStatus(c.IsLocked)
 
                         End If
                     Next
