@@ -113,10 +113,10 @@ Overridable Property ShowLengthProp As Boolean
         Set(value As Boolean)
             If _ShowLength <> value Then
                 Dim ownerTree As Tree.TreeView = CType(TreeView, Tree.TreeView)
-                Dim flag As Integer
-                ' Begin and end bracket the change as one undo step named "Show Length". The flag
+                Dim undoLock As Integer
+                ' Begin and end bracket the change as one undo step named "Show Length". The undo lock
                 ' from begin must be passed to end.
-                If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsBeginUndo("Show Length", False, flag)
+                If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsBeginUndo("Show Length", False, undoLock)
                 Dim o As Object = ___main
                 ' Without a main object the value is not changed at all, but the undo bracket
                 ' still opens and closes.
@@ -125,7 +125,7 @@ Overridable Property ShowLengthProp As Boolean
                     o.is_save()
                     o.RedrawSchematic()
                 End If
-                If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsEndUndo(flag)
+                If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsEndUndo(undoLock)
             End If
         End Set
     End Property
@@ -142,17 +142,17 @@ Overridable Property ShowMethodProp As Boolean
         Set(value As Boolean)
             If _ShowMeth <> value Then
                 Dim ownerTree As Tree.TreeView = CType(TreeView, Tree.TreeView)
-                Dim flag As Integer
+                Dim undoLock As Integer
                 ' This is the same bracketing as ShowLengthProp, with undo step name "Show
                 ' Method".
-                If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsBeginUndo("Show Method", False, flag)
+                If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsBeginUndo("Show Method", False, undoLock)
                 Dim o As Object = ___main
                 If o IsNot Nothing Then
                     ShowMethod = value
                     o.is_save()
                     o.RedrawSchematic()
                 End If
-                If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsEndUndo(flag)
+                If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsEndUndo(undoLock)
             End If
         End Set
     End Property
