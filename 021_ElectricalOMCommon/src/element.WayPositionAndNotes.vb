@@ -40,12 +40,12 @@ Partial Public Class element '							element
 
 		Dim parent_db As db = Nothing
 		If Me.Parent IsNot Nothing AndAlso Me.Parent.TreeNodeType = EnumTreeNodeType.DB Then
-			Dim tmp = DirectCast(Me.Parent, db)
-			parent_db = tmp							'pare ParentDB may change											'2refparentdb10
+			Dim parentBoard = DirectCast(Me.Parent, db)
+			parent_db = parentBoard							'pare ParentDB may change											'2refparentdb10
 			' A lone child of the same type under a motor connection or starter shows its parent's
 			' way label.
-			If Me.type = tmp.type AndAlso tmp.Nodes.Count = 1 Then
-				If tmp.IsMotorConnection() OrElse tmp.IsMotorStarter Then Return tmp.getWayPosition(inc_phase, force_auto_way)
+			If Me.type = parentBoard.type AndAlso parentBoard.Nodes.Count = 1 Then
+				If parentBoard.IsMotorConnection() OrElse parentBoard.IsMotorStarter Then Return parentBoard.getWayPosition(inc_phase, force_auto_way)
 			End If
 		End If
 
@@ -321,7 +321,7 @@ Partial Public Class element '							element
 				Me.ApplyCalcs(CBool(main_form1.ToolStripButtonRefreshCalcs.Checked))
 
 				If TypeOf Me Is db Then
-					Dim tmp As Integer = main_form1.DBCircuitEditor1.flag_load
+					Dim savedFlagLoad As Integer = main_form1.DBCircuitEditor1.flag_load
 					' flag_load is cleared only while the box is filled, then set back to its
 					' earlier value.
 					main_form1.DBCircuitEditor1.flag_load = 0
@@ -329,12 +329,12 @@ Partial Public Class element '							element
 
 					main_form1.dbloads.TextBox.Text = Me.Description
 					main_form1.VoltageDropInfoPanel.TextBox.Text = Me.Description
-					main_form1.DBCircuitEditor1.flag_load = tmp
+					main_form1.DBCircuitEditor1.flag_load = savedFlagLoad
 				Else
-					Dim tmp As Integer = main_form1.FinalCircuitEditor1.flag_load
+					Dim savedFlagLoad As Integer = main_form1.FinalCircuitEditor1.flag_load
 					main_form1.FinalCircuitEditor1.flag_load = 0
 					main_form1.FinalCircuitEditor1.TextBox1.Text = _Description
-					main_form1.FinalCircuitEditor1.flag_load = tmp
+					main_form1.FinalCircuitEditor1.flag_load = savedFlagLoad
 
 					main_form1.VoltageDropInfoPanel.TextBox.Text = Me.Description
 				End If
@@ -376,20 +376,20 @@ Partial Public Class element '							element
 				Me.ApplyCalcs(CBool(main_form1.ToolStripButtonRefreshCalcs.Checked))
 
 				If TypeOf Me Is db Then
-					Dim tmp As Integer = main_form1.DBCircuitEditor1.flag_load
+					Dim savedFlagLoad As Integer = main_form1.DBCircuitEditor1.flag_load
 					main_form1.DBCircuitEditor1.flag_load = 0
 					main_form1.DBCircuitEditor1.TextBoxPrefix.Text = Me.PlanPrefix
 
 					main_form1.dbloads.TextBox.Text = Me.Description
 					main_form1.VoltageDropInfoPanel.TextBox.Text = Me.Description
 
-					main_form1.DBCircuitEditor1.flag_load = tmp
+					main_form1.DBCircuitEditor1.flag_load = savedFlagLoad
 				Else
-					Dim tmp As Integer = main_form1.FinalCircuitEditor1.flag_load
+					Dim savedFlagLoad As Integer = main_form1.FinalCircuitEditor1.flag_load
 					main_form1.FinalCircuitEditor1.flag_load = 0
 					main_form1.FinalCircuitEditor1.TextBoxPrefix.Text = Me.PlanPrefix
 
-					main_form1.FinalCircuitEditor1.flag_load = tmp
+					main_form1.FinalCircuitEditor1.flag_load = savedFlagLoad
 
 					main_form1.VoltageDropInfoPanel.TextBox.Text = Me.Description
 
