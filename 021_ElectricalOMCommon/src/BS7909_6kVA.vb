@@ -15,7 +15,7 @@ Public Class BS7909_6kVA
     ''' members such as _Use_Sign, Part3_DateReport and CertificateType are never copied.
     ''' </summary>
     Public Overrides Function Clone() As CertificateBase
-        Dim tmp As New BS7909_6kVA
+        Dim copy As New BS7909_6kVA
 
         Dim props() = Me.GetType().GetProperties()
 
@@ -28,7 +28,7 @@ Public Class BS7909_6kVA
                 ' Properties are read from Me.GetType() but looked up by name on a BS7909_6kVA, so
                 ' every name found on the source type must also exist on this type. If it does
                 ' not, GetProperty returns Nothing and SetValue fails.
-                tmp.GetType().GetProperty(prop.Name).SetValue(tmp, prop.GetValue(Me, Nothing), Nothing)
+                copy.GetType().GetProperty(prop.Name).SetValue(copy, prop.GetValue(Me, Nothing), Nothing)
 
             End If
         Next
@@ -37,25 +37,25 @@ Public Class BS7909_6kVA
         ' item objects with the source.
         If Not SupportPDFs Is Nothing AndAlso SupportPDFs.Count > 0 Then
             For Each pdf In SupportPDFs
-                tmp.SupportPDFs.Add(pdf.Clone)
+                copy.SupportPDFs.Add(pdf.Clone)
             Next
         End If
 
         If Not Comments Is Nothing AndAlso Comments.Count > 0 Then
             For Each comp In Comments
-                tmp.Comments.Add(comp.Clone)
+                copy.Comments.Add(comp.Clone)
             Next
         End If
 
         ' These resets must come after the reflection loop. Otherwise the loop would overwrite
         ' them with the source's lock, status and ID, and the copy would not be an unlocked draft
         ' with its own identity.
-        tmp.IsLocked = False
-        tmp.Status = CertificateStatus.Draft
-        tmp.ID = Functions.getGUID(False)
+        copy.IsLocked = False
+        copy.Status = CertificateStatus.Draft
+        copy.ID = Functions.getGUID(False)
 
 
-        Return tmp
+        Return copy
     End Function
 
 #End Region
@@ -569,18 +569,18 @@ Public Class BS7909_Array
     ''' that is writable is duplicated onto the copy.
     ''' </summary>
     Public Function Clone() As BS7909_Array
-        Dim tmp As New BS7909_Array
+        Dim copy As New BS7909_Array
         Dim props() = Me.GetType().GetProperties()
 
         For Each prop In props
             If prop.CanRead AndAlso prop.CanWrite Then
 
-                tmp.GetType().GetProperty(prop.Name).SetValue(tmp, prop.GetValue(Me, Nothing), Nothing)
+                copy.GetType().GetProperty(prop.Name).SetValue(copy, prop.GetValue(Me, Nothing), Nothing)
 
             End If
         Next
 
-        Return tmp
+        Return copy
     End Function
 
 End Class
