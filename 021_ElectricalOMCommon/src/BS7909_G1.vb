@@ -17,10 +17,10 @@ Public Class BS7909_G1
     ''' </summary>
     Public Overrides Function Clone() As CertificateBase
         Dim s As New BS7909_G1
-        Dim infoList1 As PropertyInfo() = Me.GetType().GetProperties()
-        For Each a As PropertyInfo In infoList1
-            If (a.CanRead AndAlso a.CanWrite AndAlso Not a.Name.Contains("SupplySettings") AndAlso Not a.Name.Contains("InspectrionItems")) Then
-                s.GetType().GetProperty(a.Name).SetValue(s, a.GetValue(Me, Nothing), Nothing)
+        Dim props As PropertyInfo() = Me.GetType().GetProperties()
+        For Each prop As PropertyInfo In props
+            If (prop.CanRead AndAlso prop.CanWrite AndAlso Not prop.Name.Contains("SupplySettings") AndAlso Not prop.Name.Contains("InspectrionItems")) Then
+                s.GetType().GetProperty(prop.Name).SetValue(s, prop.GetValue(Me, Nothing), Nothing)
             End If
         Next
         If SupportPDFs IsNot Nothing AndAlso SupportPDFs.Count > 0 Then
@@ -170,10 +170,10 @@ Public Class BS7909_G1
     Public Class G2_Test_Results
         Public Function Clone() As G2_Test_Results
             Dim s As New G2_Test_Results
-            Dim infoList1 As PropertyInfo() = Me.GetType().GetProperties()
-            For Each a As PropertyInfo In infoList1
-                If (a.CanRead AndAlso a.CanWrite AndAlso Not a.Name.Contains("SupplySettings") AndAlso Not a.Name.Contains("InspectrionItems")) Then
-                    s.GetType().GetProperty(a.Name).SetValue(s, a.GetValue(Me, Nothing), Nothing)
+            Dim props As PropertyInfo() = Me.GetType().GetProperties()
+            For Each prop As PropertyInfo In props
+                If (prop.CanRead AndAlso prop.CanWrite AndAlso Not prop.Name.Contains("SupplySettings") AndAlso Not prop.Name.Contains("InspectrionItems")) Then
+                    s.GetType().GetProperty(prop.Name).SetValue(s, prop.GetValue(Me, Nothing), Nothing)
                 End If
             Next
             If Me.Items_Array IsNot Nothing Then
