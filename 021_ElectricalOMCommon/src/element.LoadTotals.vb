@@ -17,14 +17,14 @@ Partial Public Class element
 
                 Return myRound(PhPhVoltDrop(VD_L1_CIRCUIT_REPORT, VD_L2_CIRCUIT_REPORT, VD_L3_CIRCUIT_REPORT), 2)
             ElseIf type = 3 Then
-                Dim d1 = Math.Abs(VD_L1_CIRCUIT_REPORT)
-                Dim d2 = Math.Abs(VD_L2_CIRCUIT_REPORT)
-                Dim d3 = Math.Abs(VD_L3_CIRCUIT_REPORT)
-                If d1 >= d2 AndAlso d1 >= d3 Then
+                Dim absL1 = Math.Abs(VD_L1_CIRCUIT_REPORT)
+                Dim absL2 = Math.Abs(VD_L2_CIRCUIT_REPORT)
+                Dim absL3 = Math.Abs(VD_L3_CIRCUIT_REPORT)
+                If absL1 >= absL2 AndAlso absL1 >= absL3 Then
                     Return myRound(VD_L1_CIRCUIT_REPORT, 2)
-                ElseIf d2 >= d1 AndAlso d2 >= d3 Then
+                ElseIf absL2 >= absL1 AndAlso absL2 >= absL3 Then
                     Return myRound(VD_L2_CIRCUIT_REPORT, 2)
-                ElseIf d3 >= d1 AndAlso d3 >= d2 Then
+                ElseIf absL3 >= absL1 AndAlso absL3 >= absL2 Then
                     Return myRound(VD_L3_CIRCUIT_REPORT, 2)
                 Else
                     Return myRound(Math.Max(VD_L1_CIRCUIT_REPORT, Math.Max(VD_L2_CIRCUIT_REPORT, VD_L3_CIRCUIT_REPORT)), 2)
@@ -47,14 +47,14 @@ Partial Public Class element
 
                 Return myRound(PhPhVoltDrop(VD_L1_SUPPLY_REPORT, VD_L2_SUPPLY_REPORT, VD_L3_SUPPLY_REPORT), 2)
             ElseIf type = 3 Then
-                Dim d1 = Math.Abs(VD_L1_SUPPLY_REPORT)
-                Dim d2 = Math.Abs(VD_L2_SUPPLY_REPORT)
-                Dim d3 = Math.Abs(VD_L3_SUPPLY_REPORT)
-                If d1 >= d2 AndAlso d1 >= d3 Then
+                Dim absL1 = Math.Abs(VD_L1_SUPPLY_REPORT)
+                Dim absL2 = Math.Abs(VD_L2_SUPPLY_REPORT)
+                Dim absL3 = Math.Abs(VD_L3_SUPPLY_REPORT)
+                If absL1 >= absL2 AndAlso absL1 >= absL3 Then
                     Return myRound(VD_L1_SUPPLY_REPORT, 2)
-                ElseIf d2 >= d1 AndAlso d2 >= d3 Then
+                ElseIf absL2 >= absL1 AndAlso absL2 >= absL3 Then
                     Return myRound(VD_L2_SUPPLY_REPORT, 2)
-                ElseIf d3 >= d1 AndAlso d3 >= d2 Then
+                ElseIf absL3 >= absL1 AndAlso absL3 >= absL2 Then
                     Return myRound(VD_L3_SUPPLY_REPORT, 2)
                 Else
                     Return myRound(Math.Max(VD_L1_SUPPLY_REPORT, Math.Max(VD_L2_SUPPLY_REPORT, VD_L3_SUPPLY_REPORT)), 2)
@@ -77,14 +77,14 @@ Partial Public Class element
 
                 Return myRound(PhPhVoltDrop(vd_L1_per, vd_L2_per, vd_L3_per), 2)
             ElseIf type = 3 Then
-                Dim d1 = Math.Abs(vd_L1_per)
-                Dim d2 = Math.Abs(vd_L2_per)
-                Dim d3 = Math.Abs(vd_L3_per)
-                If d1 >= d2 AndAlso d1 >= d3 Then
+                Dim absL1 = Math.Abs(vd_L1_per)
+                Dim absL2 = Math.Abs(vd_L2_per)
+                Dim absL3 = Math.Abs(vd_L3_per)
+                If absL1 >= absL2 AndAlso absL1 >= absL3 Then
                     Return myRound(vd_L1_per, 2)
-                ElseIf d2 >= d1 AndAlso d2 >= d3 Then
+                ElseIf absL2 >= absL1 AndAlso absL2 >= absL3 Then
                     Return myRound(vd_L2_per, 2)
-                ElseIf d3 >= d1 AndAlso d3 >= d2 Then
+                ElseIf absL3 >= absL1 AndAlso absL3 >= absL2 Then
                     Return myRound(vd_L3_per, 2)
                 Else
                     Return myRound(Math.Max(Math.Abs(vd_L1_per), Math.Max(Math.Abs(vd_L2_per), Math.Abs(vd_L3_per))), 2)
@@ -111,14 +111,14 @@ Partial Public Class element
 
                 Return PhPhVoltDrop(vd_L1_per, vd_L2_per, vd_L3_per)
             ElseIf type = 3 Then
-                Dim d1 = Math.Abs(vd_L1_per)
-                Dim d2 = Math.Abs(vd_L2_per)
-                Dim d3 = Math.Abs(vd_L3_per)
-                If d1 >= d2 AndAlso d1 >= d3 Then
+                Dim absL1 = Math.Abs(vd_L1_per)
+                Dim absL2 = Math.Abs(vd_L2_per)
+                Dim absL3 = Math.Abs(vd_L3_per)
+                If absL1 >= absL2 AndAlso absL1 >= absL3 Then
                     Return vd_L1_per
-                ElseIf d2 >= d1 AndAlso d2 >= d3 Then
+                ElseIf absL2 >= absL1 AndAlso absL2 >= absL3 Then
                     Return vd_L2_per
-                ElseIf d3 >= d1 AndAlso d3 >= d2 Then
+                ElseIf absL3 >= absL1 AndAlso absL3 >= absL2 Then
                     Return vd_L3_per
                 Else
                     Return Math.Max(vd_L1_per, Math.Max(vd_L2_per, vd_L3_per))
