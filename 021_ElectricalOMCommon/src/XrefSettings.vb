@@ -31,17 +31,17 @@ Public Class XrefSettings
 
 			If TypeOf Ent Is MiviTro.Professional.vdFigures.vdInsert Then
 
-				Dim Ins0 As MiviTro.Professional.vdFigures.vdInsert = Ent
+				Dim xrefInsert As MiviTro.Professional.vdFigures.vdInsert = Ent
 				' Only xref blocks whose name starts with "DXF_" are listed; other inserts are
 				' ignored.
-				If Ins0.Block.IsXref = True AndAlso Ins0.Block.Name.StartsWith("DXF_") Then
+				If xrefInsert.Block.IsXref = True AndAlso xrefInsert.Block.Name.StartsWith("DXF_") Then
 
-					If Ins0.visibility = MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum.Visible Then
+					If xrefInsert.visibility = MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum.Visible Then
 						' Values must follow the grid's column order, with the insert object first
 						' so click handlers can get it back from Cells(0).
-						row = {Ins0, Ins0.Block.ExternalReferencePath, Ins0.visibility.ToString, Ins0.Layer.XProperties("Name"), "Refresh", "Change", "Show", "Delete"}
+						row = {xrefInsert, xrefInsert.Block.ExternalReferencePath, xrefInsert.visibility.ToString, xrefInsert.Layer.XProperties("Name"), "Refresh", "Change", "Show", "Delete"}
 					Else
-						row = {Ins0, Ins0.Block.ExternalReferencePath, Ins0.visibility.ToString, Ins0.Layer.XProperties("Name"), "Refresh", "Change", "Hide", "Delete"}
+						row = {xrefInsert, xrefInsert.Block.ExternalReferencePath, xrefInsert.visibility.ToString, xrefInsert.Layer.XProperties("Name"), "Refresh", "Change", "Hide", "Delete"}
 					End If
 					Me.DataGridView1.Rows.Add(row)
 
@@ -65,9 +65,9 @@ Public Class XrefSettings
 
 			' Cell 0 of the hidden first column holds the vdInsert itself, stored when the row was
 			' built in Load.
-			Dim Ins0 As MiviTro.Professional.vdFigures.vdInsert = Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value
-			Ins0.Block.IsXrefUnloaded = False
-			Dim path As String = System.IO.Path.GetDirectoryName(Ins0.Block.ExternalReferencePath)
+			Dim xrefInsert As MiviTro.Professional.vdFigures.vdInsert = Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value
+			xrefInsert.Block.IsXrefUnloaded = False
+			Dim path As String = System.IO.Path.GetDirectoryName(xrefInsert.Block.ExternalReferencePath)
 			' Adds the xref's folder to the document search path so the reload can find the file
 			' there.
 			If Array.IndexOf(ActiveDoc.SupportPath.Split(";"c), path) < 0 Then
@@ -75,28 +75,28 @@ Public Class XrefSettings
 				ActiveDoc.Update()
 			End If
 
-			Ins0.Block.XrefReLoad()
+			xrefInsert.Block.XrefReLoad()
 
 			DrawingCommands.ReLoadXrefs(ActiveDoc, _Plan)
 
 			' The insert is updated after the reload so the zoom uses the reloaded bounding box.
-			Ins0.Update()
+			xrefInsert.Update()
 
-			_Plan.SelectPageFromLayer(Ins0.Layer)
+			_Plan.SelectPageFromLayer(xrefInsert.Layer)
 
-			ActiveDoc.ZoomWindow(Ins0.BoundingBox.Min, Ins0.BoundingBox.Max)
+			ActiveDoc.ZoomWindow(xrefInsert.BoundingBox.Min, xrefInsert.BoundingBox.Max)
 			ActiveDoc.Redraw(True)
 			_ActiveMain.Cursor = Cursors.Default
 
 		ElseIf e.ColumnIndex = 5 Then 'Change xref
 
-			Dim Ins0 As MiviTro.Professional.vdFigures.vdInsert = Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value
+			Dim xrefInsert As MiviTro.Professional.vdFigures.vdInsert = Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value
 
 
 			Dim fbd As New OpenFileDialog
 
-			If System.IO.File.Exists(Ins0.Block.ExternalReferencePath) Then
-				fbd.FileName = Ins0.Block.ExternalReferencePath
+			If System.IO.File.Exists(xrefInsert.Block.ExternalReferencePath) Then
+				fbd.FileName = xrefInsert.Block.ExternalReferencePath
 				Try
 					If System.IO.File.Exists(fbd.FileName) Then
 						fbd.InitialDirectory = System.IO.Path.GetDirectoryName(fbd.FileName)
@@ -112,8 +112,8 @@ Public Class XrefSettings
 			fbd.Title = "Xref file browser"
 			fbd.Multiselect = True
 			If fbd.ShowDialog = DialogResult.OK Then
-				Dim block As vdBlock = Ins0.Block
-				Dim doc As vdDocument = Ins0.Document
+				Dim block As vdBlock = xrefInsert.Block
+				Dim doc As vdDocument = xrefInsert.Document
 
 				Dim newXref As String = fbd.FileName
 
@@ -134,20 +134,20 @@ Public Class XrefSettings
 					End If
 				End If
 
-				Ins0.Block.ExternalReferencePath = newXref
+				xrefInsert.Block.ExternalReferencePath = newXref
 
-				Ins0.Block.XrefReLoad()
-				Ins0.Block.Update()
-				Ins0.Update()
+				xrefInsert.Block.XrefReLoad()
+				xrefInsert.Block.Update()
+				xrefInsert.Update()
 
 				ActiveDoc.UndoHistory.StoreUndoGroup(False)
 				ActiveDoc.UndoHistory.PopEnable()
 
 				DrawingCommands.ReLoadXrefs(ActiveDoc, _Plan)
-				Ins0.Update()
-				_Plan.SelectPageFromLayer(Ins0.Layer)
+				xrefInsert.Update()
+				_Plan.SelectPageFromLayer(xrefInsert.Layer)
 
-				ActiveDoc.ZoomWindow(Ins0.BoundingBox.Min, Ins0.BoundingBox.Max)
+				ActiveDoc.ZoomWindow(xrefInsert.BoundingBox.Min, xrefInsert.BoundingBox.Max)
 				ActiveDoc.Redraw(True)
 				' With Multiselect on, FileName is only the first selected file.
 				Me.DataGridView1.Rows(e.RowIndex).Cells(1).Value = fbd.FileName
@@ -156,19 +156,19 @@ Public Class XrefSettings
 		ElseIf e.ColumnIndex = 6 Then 'Remove xref
 			_ActiveMain.Cursor = Cursors.WaitCursor
 
-			Dim Ins0 As MiviTro.Professional.vdFigures.vdInsert = Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value
+			Dim xrefInsert As MiviTro.Professional.vdFigures.vdInsert = Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value
 
 			ActiveDoc.UndoHistory.PushEnable(True)
 			ActiveDoc.UndoHistory.StoreUndoGroup(True)
 
-			If Ins0.visibility = vdFigure.VisibilityEnum.Visible Then
-				Ins0.visibility = vdFigure.VisibilityEnum.invisible
-				Ins0.Block.IsXrefUnloaded = False
-				Ins0.Block.XrefReLoad()
+			If xrefInsert.visibility = vdFigure.VisibilityEnum.Visible Then
+				xrefInsert.visibility = vdFigure.VisibilityEnum.invisible
+				xrefInsert.Block.IsXrefUnloaded = False
+				xrefInsert.Block.XrefReLoad()
 				Me.DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "Hide"
 			Else
-				Ins0.visibility = vdFigure.VisibilityEnum.Visible
-				Ins0.Block.IsXrefUnloaded = True
+				xrefInsert.visibility = vdFigure.VisibilityEnum.Visible
+				xrefInsert.Block.IsXrefUnloaded = True
 				Me.DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "Show"
 			End If
 
@@ -176,7 +176,7 @@ Public Class XrefSettings
 			ActiveDoc.UndoHistory.PopEnable()
 
 			ActiveDoc.Redraw(True)
-			Me.DataGridView1.Rows(e.RowIndex).Cells(2).Value = Ins0.visibility
+			Me.DataGridView1.Rows(e.RowIndex).Cells(2).Value = xrefInsert.visibility
 			_ActiveMain.Cursor = Cursors.Default
 
 		ElseIf e.ColumnIndex = 7 Then 'remove entire from drawing
@@ -188,23 +188,23 @@ Public Class XrefSettings
 				ActiveDoc.UndoHistory.PushEnable(True)
 				ActiveDoc.UndoHistory.StoreUndoGroup(True)
 				Try
-					Dim Ins0 As MiviTro.Professional.vdFigures.vdInsert = Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value
+					Dim xrefInsert As MiviTro.Professional.vdFigures.vdInsert = Me.DataGridView1.Rows(e.RowIndex).Cells(0).Value
 
 					If True Then
 
 						' Every insert of this block is deleted, not only the one in this row.
-						For Each Ent As vdFigure In Ins0.Document.Model.Entities
+						For Each Ent As vdFigure In xrefInsert.Document.Model.Entities
 							If TypeOf Ent Is MiviTro.Professional.vdFigures.vdInsert Then
 								Dim Insert As MiviTro.Professional.vdFigures.vdInsert = Ent
-								If Insert.Block Is Ins0.Block Then
+								If Insert.Block Is xrefInsert.Block Then
 									Insert.Deleted = True
 								End If
 							End If
 						Next
 
-						Ins0.Block.Deleted = True
-						Ins0.Document.SupportPath = Ins0.Document.SupportPath.Replace(Ins0.Block.ExternalReferencePath, "")
-						Ins0.Document.Update()
+						xrefInsert.Block.Deleted = True
+						xrefInsert.Document.SupportPath = xrefInsert.Document.SupportPath.Replace(xrefInsert.Block.ExternalReferencePath, "")
+						xrefInsert.Document.Update()
 
 					End If
 					Me.DataGridView1.Rows.RemoveAt(e.RowIndex)
