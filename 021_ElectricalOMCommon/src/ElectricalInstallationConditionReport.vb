@@ -1220,43 +1220,43 @@ Public Class ElectricalInstallationConditionReport
             ' not reload them. A list that is later emptied is loaded again on the next read.
             If _InspectionItems.Count = 0 Then
                 If Category = EnumCertificateCategory.EICR_Domestic_26 Then
-                    Dim inspectionItems1 As New List(Of UKFormsShares.InsepctionItemBase)()
-                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_Domestic_26(inspectionItems1, True, Me)
+                    Dim baseItems As New List(Of UKFormsShares.InsepctionItemBase)()
+                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_Domestic_26(baseItems, True, Me)
                     ' Items are built from the shared base list and then cloned with this
                     ' report as their owner, so each report holds its own item objects.
-                    _InspectionItems = InspectedItem.CloneFromBaseList(inspectionItems1, Me)
+                    _InspectionItems = InspectedItem.CloneFromBaseList(baseItems, Me)
                 ElseIf Category = EnumCertificateCategory.EICR_26 Then
-                    Dim inspectionItems1 As New List(Of UKFormsShares.InsepctionItemBase)()
-                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_26(inspectionItems1, True, Me)
-                    _InspectionItems = InspectedItem.CloneFromBaseList(inspectionItems1, Me)
+                    Dim baseItems As New List(Of UKFormsShares.InsepctionItemBase)()
+                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_26(baseItems, True, Me)
+                    _InspectionItems = InspectedItem.CloneFromBaseList(baseItems, Me)
                 ElseIf Category = EnumCertificateCategory.EICR_Domestic_24 Then
-                    Dim inspectionItems1 As New List(Of UKFormsShares.InsepctionItemBase)()
+                    Dim baseItems As New List(Of UKFormsShares.InsepctionItemBase)()
                     ' A3:2024 domestic reports load the A2:2022 domestic checklist. No
                     ' separate 2024 checklist is loaded here.
-                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_Domestic_22(inspectionItems1, True, Me)
-                    _InspectionItems = InspectedItem.CloneFromBaseList(inspectionItems1, Me)
+                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_Domestic_22(baseItems, True, Me)
+                    _InspectionItems = InspectedItem.CloneFromBaseList(baseItems, Me)
                 ElseIf Category = EnumCertificateCategory.EICR_24 Then
-                    Dim inspectionItems1 As New List(Of UKFormsShares.InsepctionItemBase)()
+                    Dim baseItems As New List(Of UKFormsShares.InsepctionItemBase)()
                     ' A3:2024 commercial reports likewise load the A2:2022 checklist.
-                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_22(inspectionItems1, True, Me)
-                    _InspectionItems = InspectedItem.CloneFromBaseList(inspectionItems1, Me)
+                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_22(baseItems, True, Me)
+                    _InspectionItems = InspectedItem.CloneFromBaseList(baseItems, Me)
 
                 ElseIf Category = EnumCertificateCategory.EICR_Domestic_22 Then
-                    Dim inspectionItems1 As New List(Of UKFormsShares.InsepctionItemBase)()
-                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_Domestic_22(inspectionItems1, True, Me)
-                    _InspectionItems = InspectedItem.CloneFromBaseList(inspectionItems1, Me)
+                    Dim baseItems As New List(Of UKFormsShares.InsepctionItemBase)()
+                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_Domestic_22(baseItems, True, Me)
+                    _InspectionItems = InspectedItem.CloneFromBaseList(baseItems, Me)
                 ElseIf Category = EnumCertificateCategory.EICR_22 Then
-                    Dim inspectionItems1 As New List(Of UKFormsShares.InsepctionItemBase)()
-                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_22(inspectionItems1, True, Me)
-                    _InspectionItems = InspectedItem.CloneFromBaseList(inspectionItems1, Me)
+                    Dim baseItems As New List(Of UKFormsShares.InsepctionItemBase)()
+                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_22(baseItems, True, Me)
+                    _InspectionItems = InspectedItem.CloneFromBaseList(baseItems, Me)
                 ElseIf Category = EnumCertificateCategory.EICR_Domestic Then
-                    Dim inspectionItems1 As New List(Of UKFormsShares.InsepctionItemBase)()
-                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_Domestic(inspectionItems1, True, Me)
-                    _InspectionItems = InspectedItem.CloneFromBaseList(inspectionItems1, Me)
+                    Dim baseItems As New List(Of UKFormsShares.InsepctionItemBase)()
+                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR_Domestic(baseItems, True, Me)
+                    _InspectionItems = InspectedItem.CloneFromBaseList(baseItems, Me)
                 Else
-                    Dim inspectionItems1 As New List(Of UKFormsShares.InsepctionItemBase)()
-                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR(inspectionItems1, True, Me)
-                    _InspectionItems = InspectedItem.CloneFromBaseList(inspectionItems1, Me)
+                    Dim baseItems As New List(Of UKFormsShares.InsepctionItemBase)()
+                    UKFormsShares.UKFormsShares.InitInspectionItemsEICR(baseItems, True, Me)
+                    _InspectionItems = InspectedItem.CloneFromBaseList(baseItems, Me)
                 End If
 
             End If
