@@ -525,31 +525,31 @@ Partial Public Class element
     Public Function IsParentMotorStarter(ByRef refStarterOverload As Double, Optional setOverload As Double = -1) As Boolean
         ' Walks up through junction boxes only. The first db that is neither a starter nor a
         ' junction box ends the search. Non-db nodes are passed over.
-        Dim p1 As Tree.TreeNode = Parent
-        While p1 IsNot Nothing
-            If (p1.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB) Then
-                If CType(p1, db).IsMotorStarter Then
+        Dim ancestor As Tree.TreeNode = Parent
+        While ancestor IsNot Nothing
+            If (ancestor.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB) Then
+                If CType(ancestor, db).IsMotorStarter Then
                     ' A setOverload of 0 is written, since only negative values mean read-only.
-                    If setOverload >= 0 Then CType(p1, db).MotorStarterOverload = setOverload
-                    refStarterOverload = CType(p1, db).MotorStarterOverload
+                    If setOverload >= 0 Then CType(ancestor, db).MotorStarterOverload = setOverload
+                    refStarterOverload = CType(ancestor, db).MotorStarterOverload
                     Return True
-                ElseIf Not CType(p1, db).IsJunctionBox() Then
+                ElseIf Not CType(ancestor, db).IsJunctionBox() Then
                     Exit While
                 End If
             End If
-            p1 = p1.Parent
+            ancestor = ancestor.Parent
         End While
         Return False
     End Function
     Public Sub CleanUpsteamMotorResults()
         ' Unlike the starter search, this clears results on every db up to the root, not just
         ' through junction boxes.
-        Dim p1 As Tree.TreeNode = Parent
-        While p1 IsNot Nothing
-            If p1 IsNot Nothing AndAlso (p1.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB) Then
-                CType(p1, db).MotorConnectionResults = Nothing
+        Dim ancestor As Tree.TreeNode = Parent
+        While ancestor IsNot Nothing
+            If ancestor IsNot Nothing AndAlso (ancestor.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB) Then
+                CType(ancestor, db).MotorConnectionResults = Nothing
             End If
-            p1 = p1.Parent
+            ancestor = ancestor.Parent
         End While
     End Sub
     ''' <summary>
@@ -604,9 +604,9 @@ Partial Public Class element
         Get
             ' A parent starter's class wins. NA is returned when neither a parent starter nor an
             ' own starter applies.
-            Dim p1 As db = ParentMotorStarter()
-            If p1 IsNot Nothing Then
-                Return p1.MotorStarterOverloadClass
+            Dim starterBoard As db = ParentMotorStarter()
+            If starterBoard IsNot Nothing Then
+                Return starterBoard.MotorStarterOverloadClass
             End If
             If _UseMotorStarter Then
                 Return _MotorOverloadClass
@@ -626,11 +626,11 @@ Partial Public Class element
     ''' otherwise they are written to this element itself. setting = starter current in Amps. </summary>
     Public Sub SetMotorOverload(setting As Double, cls As OverloadRelayCurve.EnumOverloadClass, Optional relayId As String = Nothing)
         ' A relayId of Nothing leaves the stored relay unchanged.
-        Dim p1 As db = ParentMotorStarter()
-        If p1 IsNot Nothing Then
-            p1.MotorStarterOverload = setting
-            p1.MotorStarterOverloadClass = cls
-            If relayId IsNot Nothing Then p1.MotorStarterOverloadRelayId = relayId
+        Dim starterBoard As db = ParentMotorStarter()
+        If starterBoard IsNot Nothing Then
+            starterBoard.MotorStarterOverload = setting
+            starterBoard.MotorStarterOverloadClass = cls
+            If relayId IsNot Nothing Then starterBoard.MotorStarterOverloadRelayId = relayId
         Else
             MotorStarterRating = setting
             MotorOverloadClass = cls
@@ -650,13 +650,13 @@ Partial Public Class element
     ''' IsParentMotorStarter this does not write setOverload to anything.
     ''' </summary>
     Public Function ParentMotorStarter() As db
-        Dim p1 As Tree.TreeNode = Parent
-        While p1 IsNot Nothing
-            If p1.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB Then
-                If CType(p1, db).IsMotorStarter Then Return CType(p1, db)
-                If Not CType(p1, db).IsJunctionBox() Then Exit While
+        Dim ancestor As Tree.TreeNode = Parent
+        While ancestor IsNot Nothing
+            If ancestor.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB Then
+                If CType(ancestor, db).IsMotorStarter Then Return CType(ancestor, db)
+                If Not CType(ancestor, db).IsJunctionBox() Then Exit While
             End If
-            p1 = p1.Parent
+            ancestor = ancestor.Parent
         End While
         Return Nothing
     End Function
@@ -724,12 +724,12 @@ Partial Public Class element
         Dim res As New List(Of ValueTuple(Of element, Boolean))
         ' the element itself (its own short circuit device, e.g. the motor fuse)
         If useCPD Then res.Add(New ValueTuple(Of element, Boolean)(Me, False))
-        Dim p1 As Tree.TreeNode = Parent
-        While p1 IsNot Nothing AndAlso p1.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB
-            Dim mostParrent As db = CType(p1, db)
+        Dim ancestor As Tree.TreeNode = Parent
+        While ancestor IsNot Nothing AndAlso ancestor.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.DB
+            Dim mostParrent As db = CType(ancestor, db)
             If mostParrent.useIncomerSC Then res.Add(New ValueTuple(Of element, Boolean)(mostParrent, True))
             If mostParrent.useCPD Then res.Add(New ValueTuple(Of element, Boolean)(mostParrent, False))
-            p1 = p1.Parent
+            ancestor = ancestor.Parent
         End While
         Return res
     End Function
@@ -802,11 +802,11 @@ Partial Public Class element
         ' at is reset so a True result with no check reports 0.
         at = 0
         If band Is Nothing Then Return True
-        Dim p1 As List(Of ValueTuple(Of element, Boolean)) = getProtectionPositions()
+        Dim protectionPositions As List(Of ValueTuple(Of element, Boolean)) = getProtectionPositions()
         ' Index 0 is the protection that cuts the band, so the upstream check needs a second
         ' position at index 1.
-        If p1.Count < 2 Then Return True
-        Return OverloadRelayCurve.UpstreamClear(band, getProtectionCurve(p1(1)), at)
+        If protectionPositions.Count < 2 Then Return True
+        Return OverloadRelayCurve.UpstreamClear(band, getProtectionCurve(protectionPositions(1)), at)
     End Function
     Public Overridable Property useCPD As Boolean
         Get
