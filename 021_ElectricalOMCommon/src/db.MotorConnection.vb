@@ -126,14 +126,14 @@ Partial Public Class db
                     nodes.Add(node)
 
                     If node.TreeNodeType = TreeNode.EnumTreeNodeType.DB Then
-                        Dim db1 As db = CType(node, db)
+                        Dim nodeBoard As db = CType(node, db)
                         ' The other switches of a parallel group copy this board's
                         ' calculations and active supply, and are listed right after it.
-                        If db1.ParallelSwitchesCount > 1 Then
-                            For Each item In db1.ParallelSwitches
+                        If nodeBoard.ParallelSwitchesCount > 1 Then
+                            For Each item In nodeBoard.ParallelSwitches
                                 If item IsNot node Then
                                     item._mirror_calcs(CType(node, db))
-                                    item.ActiveSupply = db1.ActiveSupply
+                                    item.ActiveSupply = nodeBoard.ActiveSupply
                                     nodes.Add(item)
                                 End If
                             Next
@@ -155,9 +155,9 @@ Partial Public Class db
                 nodes.Add(node)
 
                 If node.TreeNodeType = TreeNode.EnumTreeNodeType.DB Then
-                    Dim db1 As db = CType(node, db)
-                    If db1.ParallelSwitchesCount > 1 Then
-                        For Each item In db1.ParallelSwitches
+                    Dim nodeBoard As db = CType(node, db)
+                    If nodeBoard.ParallelSwitchesCount > 1 Then
+                        For Each item In nodeBoard.ParallelSwitches
                             If item IsNot node Then
                                 Dim itemSwitchboard = item.Tag.Switchboards.Item(item.Tag.Switchboards.Indexof(item.Tag))
                                 Dim nodeSwitchboard = node.Tag.Switchboards.Item(node.Tag.Switchboards.Indexof(node.Tag))
@@ -165,7 +165,7 @@ Partial Public Class db
                                 ' are listed here.
                                 If itemSwitchboard.supplies.Item(item.Tag.Switchboards.Indexof(item.Tag)) Is nodeSwitchboard.supplies.Item(node.Tag.Switchboards.Indexof(node.Tag)) Then
                                     item._mirror_calcs(CType(node, db))
-                                    item.ActiveSupply = db1.ActiveSupply
+                                    item.ActiveSupply = nodeBoard.ActiveSupply
                                     nodes.Add(item)
                                 End If
                             End If
