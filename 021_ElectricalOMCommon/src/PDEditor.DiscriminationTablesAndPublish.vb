@@ -17,12 +17,12 @@ Partial Public Class PDEditor
             DeviceFamelyXBindersDiscimination.Clear()
             ' Takes the family's grandparent element and wraps each child as a device type. The
             ' candidates are all families under those elements except the current one.
-            For Each e1 In DeviceFamelyXBinder.x.Parent.Parent.Elements()
-                Dim DeviceTypeXBinder = New DeviceTypeXBinder(e1)
-                For Each DeviceFamelyXBinder1 In DeviceTypeXBinder.DeviceFamelyXBinders
-                    If DeviceFamelyXBinder1.x IsNot DeviceFamelyXBinder.x Then
-                        ComboBoxAvailableDevicesForDiscrimination.Items.Add($"{DeviceFamelyXBinder1.Type.ToString} - {DeviceFamelyXBinder1.Name}")
-                        DeviceFamelyXBindersDiscimination.Add(DeviceFamelyXBinder1)
+            For Each typeXml In DeviceFamelyXBinder.x.Parent.Parent.Elements()
+                Dim DeviceTypeXBinder = New DeviceTypeXBinder(typeXml)
+                For Each candidateFamily In DeviceTypeXBinder.DeviceFamelyXBinders
+                    If candidateFamily.x IsNot DeviceFamelyXBinder.x Then
+                        ComboBoxAvailableDevicesForDiscrimination.Items.Add($"{candidateFamily.Type.ToString} - {candidateFamily.Name}")
+                        DeviceFamelyXBindersDiscimination.Add(candidateFamily)
                     End If
                 Next
             Next
@@ -41,12 +41,12 @@ Partial Public Class PDEditor
 
                 ComboBoxAvailableDevicesForDiscrimination.Items.Clear()
                 DeviceFamelyXBindersDiscimination.Clear()
-                For Each e1 In DeviceInXBinder.DeviceFamelyXBinder.x.Parent.Parent.Elements()
-                    Dim DeviceTypeXBinder = New DeviceTypeXBinder(e1)
-                    For Each DeviceFamelyXBinder1 In DeviceTypeXBinder.DeviceFamelyXBinders
-                        If DeviceFamelyXBinder1.x IsNot DeviceInXBinder.DeviceFamelyXBinder.x Then
-                            ComboBoxAvailableDevicesForDiscrimination.Items.Add($"{DeviceFamelyXBinder1.Type.ToString} - {DeviceFamelyXBinder1.Name}")
-                            DeviceFamelyXBindersDiscimination.Add(DeviceFamelyXBinder1)
+                For Each typeXml In DeviceInXBinder.DeviceFamelyXBinder.x.Parent.Parent.Elements()
+                    Dim DeviceTypeXBinder = New DeviceTypeXBinder(typeXml)
+                    For Each candidateFamily In DeviceTypeXBinder.DeviceFamelyXBinders
+                        If candidateFamily.x IsNot DeviceInXBinder.DeviceFamelyXBinder.x Then
+                            ComboBoxAvailableDevicesForDiscrimination.Items.Add($"{candidateFamily.Type.ToString} - {candidateFamily.Name}")
+                            DeviceFamelyXBindersDiscimination.Add(candidateFamily)
                         End If
                     Next
                 Next
@@ -105,7 +105,7 @@ Partial Public Class PDEditor
         Dim pathh = publish_dir
         Dim di = IO.Directory.CreateDirectory(pathh)
         Dim formatter As IFormatter = New BinaryFormatter
-        For Each e1 In doc.Root.Elements
+        For Each manufacturerXml In doc.Root.Elements
             ' Reaching here with totalCount above 1 implies a label was passed, because totalCount
             ' stays 0 otherwise.
             If totalCount > 1 Then
@@ -117,12 +117,12 @@ Partial Public Class PDEditor
                     label.Parent.Refresh()
                 End If
             End If
-            Dim ManufactureXBinder = New ManufactureXBinder(e1)
+            Dim ManufactureXBinder = New ManufactureXBinder(manufacturerXml)
             If ManufactureXBinder.Hidden Then Continue For
 
-            Dim m = New Manufacture(e1)
-            Dim e2 = New XElement("M", New XAttribute("N", m.Name), New XAttribute("V", m.Version), New XAttribute("DC", m.DC), New XAttribute("HV", m.HV))
-            res.Root.Add(e2)
+            Dim m = New Manufacture(manufacturerXml)
+            Dim manufacturerEntry = New XElement("M", New XAttribute("N", m.Name), New XAttribute("V", m.Version), New XAttribute("DC", m.DC), New XAttribute("HV", m.HV))
+            res.Root.Add(manufacturerEntry)
             Dim path = pathh + "M\"
             Dim di1 = IO.Directory.CreateDirectory(path)
             Dim stream As Stream = New FileStream(path + m.Name, FileMode.Create, FileAccess.Write, FileShare.None)
@@ -131,13 +131,13 @@ Partial Public Class PDEditor
             Dim di2 = IO.Directory.CreateDirectory(pathh + "DT\" + m.Name)
             Dim DeviceTypecount As Integer = 0
             If totalCount = 1 Then
-                DeviceTypecount = e1.Elements().Count
+                DeviceTypecount = manufacturerXml.Elements().Count
             End If
             Dim originaltextForDevieTypes = ""
             If label IsNot Nothing Then
                 originaltextForDevieTypes = label.Text
             End If
-            For Each e11 In e1.Elements
+            For Each typeXml In manufacturerXml.Elements
                 ' parsed is still 0 here because the per-manufacturer branch is skipped when
                 ' totalCount is 1. For example, 2 of 8 device types shows 25 %.
                 If totalCount = 1 AndAlso DeviceTypecount > 0 Then
@@ -150,12 +150,12 @@ Partial Public Class PDEditor
                     End If
                 End If
 
-                Dim DeviceTypeXBinder = New DeviceTypeXBinder(e11)
+                Dim DeviceTypeXBinder = New DeviceTypeXBinder(typeXml)
                 If DeviceTypeXBinder.Hidden Then Continue For
 
-                Dim dt = New DeviceType(e11, m)
-                Dim e12 = New XElement("T", New XAttribute("I", dt.Id), New XAttribute("T", CInt(dt.Type)), New XAttribute("N", dt.Name))
-                e2.Add(e12)
+                Dim dt = New DeviceType(typeXml, m)
+                Dim typeEntry = New XElement("T", New XAttribute("I", dt.Id), New XAttribute("T", CInt(dt.Type)), New XAttribute("N", dt.Name))
+                manufacturerEntry.Add(typeEntry)
                 Dim path2 = pathh + "T\"
                 Dim di11 = IO.Directory.CreateDirectory(path2)
                 stream = New FileStream(path2 + dt.Id, FileMode.Create, FileAccess.Write, FileShare.None)
@@ -163,8 +163,8 @@ Partial Public Class PDEditor
                 stream.Close()
 
                 Dim temp As String = ""
-                For Each e13 In e11.Elements
-                    Dim DeviceFamelyXBinder = New DeviceFamelyXBinder(e13)
+                For Each familyXml In typeXml.Elements
+                    Dim DeviceFamelyXBinder = New DeviceFamelyXBinder(familyXml)
                     If DeviceFamelyXBinder.Hidden Then Continue For
 
                     If label IsNot Nothing Then
@@ -184,16 +184,16 @@ Partial Public Class PDEditor
                         End If
                     End If
 
-                    Dim fam = New DeviceFamely(e13, dt)
-                    Dim e14 = New XElement("F", New XAttribute("I", fam.Id), New XAttribute("N", fam.Name))
-                    e12.Add(e14)
+                    Dim fam = New DeviceFamely(familyXml, dt)
+                    Dim familyEntry = New XElement("F", New XAttribute("I", fam.Id), New XAttribute("N", fam.Name))
+                    typeEntry.Add(familyEntry)
                     Dim path3 = pathh + "F\"
                     Dim di13 = IO.Directory.CreateDirectory(path3)
                     stream = New FileStream(path3 + fam.Id, FileMode.Create, FileAccess.Write, FileShare.None)
                     formatter.Serialize(stream, fam)
                     stream.Close()
-                    If e13.Element("Discriminations") IsNot Nothing Then
-                        For Each e15 In e13.Element("Discriminations").Elements
+                    If familyXml.Element("Discriminations") IsNot Nothing Then
+                        For Each discriminationXml In familyXml.Element("Discriminations").Elements
                             Dim UpId As String = Nothing
                             Dim d_temp As New Dictionary(Of String, Double)
                             Dim DownId As String = ""
@@ -201,28 +201,28 @@ Partial Public Class PDEditor
                             ' Attributes are read in document order, so the kA multiplier reaches
                             ' only the D_ attributes that come after DiscriminationValuesInKA. Any
                             ' D_ attribute placed before the flag is stored unscaled.
-                            For Each a1 In e15.Attributes
-                                If a1.Name.LocalName = "DownId" Then
-                                    DownId = a1.Value
-                                ElseIf a1.Name.LocalName = "UpId" Then
-                                    If a1.Value.Length > 0 Then UpId = a1.Value
-                                ElseIf a1.Name.LocalName = "DiscriminationValuesInKA" Then
-                                    If a1.Value = "True" Then
+                            For Each attrib In discriminationXml.Attributes
+                                If attrib.Name.LocalName = "DownId" Then
+                                    DownId = attrib.Value
+                                ElseIf attrib.Name.LocalName = "UpId" Then
+                                    If attrib.Value.Length > 0 Then UpId = attrib.Value
+                                ElseIf attrib.Name.LocalName = "DiscriminationValuesInKA" Then
+                                    If attrib.Value = "True" Then
                                         mult = 1000
                                     End If
-                                ElseIf a1.Name.LocalName.StartsWith("D_") Then
+                                ElseIf attrib.Name.LocalName.StartsWith("D_") Then
                                     ' Non-numeric or missing values are dropped. Duplicate keys
                                     ' cannot reach Add because XML forbids repeated attribute
                                     ' names on one element.
-                                    If a1.Value IsNot Nothing AndAlso IsNumeric(a1.Value) Then
-                                        Dim v = CDbl(a1.Value)
+                                    If attrib.Value IsNot Nothing AndAlso IsNumeric(attrib.Value) Then
+                                        Dim v = CDbl(attrib.Value)
                                         ' 999 is stored unscaled whatever the unit flag says.
                                         ' Every other value is multiplied, e.g. "2.5" with the kA
                                         ' flag becomes 2500.
                                         If v = 999 Then
-                                            d_temp.Add(a1.Name.LocalName, v)
+                                            d_temp.Add(attrib.Name.LocalName, v)
                                         Else
-                                            d_temp.Add(a1.Name.LocalName, v * mult)
+                                            d_temp.Add(attrib.Name.LocalName, v * mult)
                                         End If
                                     End If
                                 End If
@@ -243,11 +243,11 @@ Partial Public Class PDEditor
                     End If
                     ' Every visible family needs a Devices element, otherwise Elements is called
                     ' on Nothing.
-                    For Each e15 In e13.Element("Devices").Elements
-                        Dim deviceInBinder = New DeviceInXBinder(e15)
+                    For Each deviceXml In familyXml.Element("Devices").Elements
+                        Dim deviceInBinder = New DeviceInXBinder(deviceXml)
                         If deviceInBinder.Hidden Then Continue For
 
-                        Dim device = New DeviceIn(e15, fam)
+                        Dim device = New DeviceIn(deviceXml, fam)
                         Dim ICU_415 As Double = -1
                         Dim ICU_240 As Double = -1
                         Dim ICU_DC As Double = -1
@@ -272,11 +272,11 @@ Partial Public Class PDEditor
                         For Each bc In device.BreakingCapacityPointsDC
                             ICU_DC = bc.Icu
                         Next
-                        Dim e96 = New XElement("D", New XAttribute("R", device.Rating), New XAttribute("KA_415", ICU_415), New XAttribute("KA_240", ICU_240), New XAttribute("S", device.HasSettings), New XAttribute("I", device.Id))
+                        Dim deviceEntry = New XElement("D", New XAttribute("R", device.Rating), New XAttribute("KA_415", ICU_415), New XAttribute("KA_240", ICU_240), New XAttribute("S", device.HasSettings), New XAttribute("I", device.Id))
                         If ICU_DC > 0 Then
-                            e96.Add(New XAttribute("KA_DC", ICU_DC))
+                            deviceEntry.Add(New XAttribute("KA_DC", ICU_DC))
                         End If
-                        e14.Add(e96)
+                        familyEntry.Add(deviceEntry)
                         Dim path98 = pathh + "D\"
                         Dim di2000 = IO.Directory.CreateDirectory(path98)
                         stream = New FileStream(path98 + device.Id, FileMode.Create, FileAccess.Write, FileShare.None)
