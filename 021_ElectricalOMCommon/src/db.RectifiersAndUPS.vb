@@ -453,27 +453,27 @@ Partial Public Class db
         Return False
     End Function
     Public Function BTSTapOffLoads() As String
-        Dim t1 As String = ""
-        Dim t2 As String = ""
+        Dim tapOff1 As String = ""
+        Dim tapOff2 As String = ""
 
         ' Every child node must be an element, or the loop cast throws. Only the first two
         ' tap-offs are reported, and any later ones are ignored.
         For Each item As element In Nodes
             ' get the first tapoff
             If Not TypeOf item Is db OrElse Not CType(item, db).BusBarTrunkingSection Then
-                If t1 = "" Then
-                    t1 = item.IB_REPORT
-                ElseIf t2 = "" Then
-                    t2 = item.IB_REPORT
+                If tapOff1 = "" Then
+                    tapOff1 = item.IB_REPORT
+                ElseIf tapOff2 = "" Then
+                    tapOff2 = item.IB_REPORT
                 End If
             End If
         Next
-        If t1.Length > 0 AndAlso t2.Length > 0 Then
-            Return "Tap-off 1: " & t1 & vbCrLf & "Tap-off 2: " & t2
-        ElseIf t1.Length > 0 Then
-            Return t1
-        ElseIf t2.Length > 0 Then
-            Return t2
+        If tapOff1.Length > 0 AndAlso tapOff2.Length > 0 Then
+            Return "Tap-off 1: " & tapOff1 & vbCrLf & "Tap-off 2: " & tapOff2
+        ElseIf tapOff1.Length > 0 Then
+            Return tapOff1
+        ElseIf tapOff2.Length > 0 Then
+            Return tapOff2
         Else
             Return ""
         End If
@@ -515,33 +515,33 @@ Partial Public Class db
     ''' first two tap-offs are listed.
     ''' </summary>
     Public Function getBTSSectionTapOffDesctription() As String
-        Dim t1 As String = ""
-        Dim t2 As String = ""
+        Dim tapOff1 As String = ""
+        Dim tapOff2 As String = ""
 
         For Each item As TreeNode In Nodes
             ' get the first tapoff
             If Not TypeOf item Is db OrElse Not CType(item, db).BusBarTrunkingSection Then
-                If t1.Length = 0 Then
+                If tapOff1.Length = 0 Then
                     Dim pd1 As String = ""
                     If CType(item, element).useCPD Then
                         pd1 = CType(item, element).DeviceInSC.DescriptionWithManufacturer & " | " & CType(item, element).getProtectionDescriptionAll(True, False) & " --> "
                     End If
-                    t1 = pd1 & CType(item, element).Description
-                ElseIf t2.Length = 0 Then
+                    tapOff1 = pd1 & CType(item, element).Description
+                ElseIf tapOff2.Length = 0 Then
                     Dim pd2 As String = ""
                     If CType(item, element).useCPD Then
                         pd2 = CType(item, element).DeviceInSC.DescriptionWithManufacturer & " | " & CType(item, element).getProtectionDescriptionAll(True, False) & " --> "
                     End If
-                    t2 = pd2 & CType(item, element).Description
+                    tapOff2 = pd2 & CType(item, element).Description
                 End If
             End If
         Next
-        If t1.Length > 0 AndAlso t2.Length > 0 Then
-            Return "Tap-off 1: " & t1 & vbCrLf & "Tap-off 2: " & t2
-        ElseIf t1.Length > 0 Then
-            Return t1
-        ElseIf t2.Length > 0 Then
-            Return t2
+        If tapOff1.Length > 0 AndAlso tapOff2.Length > 0 Then
+            Return "Tap-off 1: " & tapOff1 & vbCrLf & "Tap-off 2: " & tapOff2
+        ElseIf tapOff1.Length > 0 Then
+            Return tapOff1
+        ElseIf tapOff2.Length > 0 Then
+            Return tapOff2
         Else
             Return ""
         End If
