@@ -268,10 +268,10 @@ Partial Class PDEditor
                             .x.Element("Settings").Add(New XElement("SCs"))
                         End If
                         ' The new entry always has HasOff set to 0 and a single SCV child.
-                        Dim e1 As New XElement("SC", {(New XAttribute("Setting", "SC")), (New XAttribute("HasOff", "0"))})
-                        Dim e2 As New XElement("SCV", {((New XAttribute("L", val))), (New XAttribute("V", val / .Rating)), (New XAttribute("Tmin", 0.8)), (New XAttribute("Tmax", 1.2))})
-                        e1.Add(e2)
-                        .x.Element("Settings").Element("SCs").Add(e1)
+                        Dim scElement As New XElement("SC", {(New XAttribute("Setting", "SC")), (New XAttribute("HasOff", "0"))})
+                        Dim scValueElement As New XElement("SCV", {((New XAttribute("L", val))), (New XAttribute("V", val / .Rating)), (New XAttribute("Tmin", 0.8)), (New XAttribute("Tmax", 1.2))})
+                        scElement.Add(scValueElement)
+                        .x.Element("Settings").Element("SCs").Add(scElement)
                     End If
                 End With
             End If
@@ -305,10 +305,10 @@ Partial Class PDEditor
                             If .x.Element("Settings") Is Nothing Then .x.Add(New XElement("Settings"))
                             .x.Element("Settings").Add(New XElement("SCs"))
                         End If
-                        Dim e1 As New XElement("SC", {(New XAttribute("Setting", "SC")), (New XAttribute("HasOff", "0"))})
-                        Dim e2 As New XElement("SCV", {((New XAttribute("L", val))), (New XAttribute("V", val)), (New XAttribute("Tmin", 0.8)), (New XAttribute("Tmax", 1.2))})
-                        e1.Add(e2)
-                        .x.Element("Settings").Element("SCs").Add(e1)
+                        Dim scElement As New XElement("SC", {(New XAttribute("Setting", "SC")), (New XAttribute("HasOff", "0"))})
+                        Dim scValueElement As New XElement("SCV", {((New XAttribute("L", val))), (New XAttribute("V", val)), (New XAttribute("Tmin", 0.8)), (New XAttribute("Tmax", 1.2))})
+                        scElement.Add(scValueElement)
+                        .x.Element("Settings").Element("SCs").Add(scElement)
                     End If
                 End With
             End If
