@@ -323,18 +323,18 @@ Public Class PDSettings
     Public Sub UpdateActiveSetting()
         For Each ctrl As Windows.Forms.Control In Panel.Controls
             If TypeOf ctrl Is PDSetting Then
-                Dim ctrl1 As PDSetting = ctrl
-                ctrl1.LabelSetting.BackColor = Drawing.Color.Gray
-                ctrl1.PictureBoxInfo.BackColor = Drawing.Color.Gray
+                Dim settingControl As PDSetting = ctrl
+                settingControl.LabelSetting.BackColor = Drawing.Color.Gray
+                settingControl.PictureBoxInfo.BackColor = Drawing.Color.Gray
                 ' _ci is only read when a setting has a VdRect, so such settings require a curve.
-                If Not ctrl1.VdRect Is Nothing AndAlso ctrl1.VdRect Is _ci.CurveViewer.ActiveSetting Then
-                    ctrl1.LabelSetting.BackColor = Drawing.Color.Lime
-                    ctrl1.PictureBoxInfo.BackColor = Drawing.Color.Lime
+                If Not settingControl.VdRect Is Nothing AndAlso settingControl.VdRect Is _ci.CurveViewer.ActiveSetting Then
+                    settingControl.LabelSetting.BackColor = Drawing.Color.Lime
+                    settingControl.PictureBoxInfo.BackColor = Drawing.Color.Lime
                 End If
             ElseIf TypeOf ctrl Is PDSettingRelay Then
-                Dim ctrl1 As PDSettingRelay = ctrl
+                Dim relayControl As PDSettingRelay = ctrl
                 ' Relay labels are always reset to gray and never highlighted.
-                ctrl1.LabelSetting.BackColor = Drawing.Color.Gray
+                relayControl.LabelSetting.BackColor = Drawing.Color.Gray
 
             End If
         Next
@@ -343,25 +343,25 @@ Public Class PDSettings
     Public Sub UpdateSettings()
         For Each ctrl As Windows.Forms.Control In Panel.Controls
             If TypeOf ctrl Is PDSetting Then
-                Dim ctrl1 As PDSetting = ctrl
-                If ctrl1.DeviceSettingContainer.ControlingSettings IsNot Nothing AndAlso ctrl1.DeviceSettingContainer.ControlingSettings.Count > 0 Then
-                    For Each ctrl2 In Panel.Controls
-                        If TypeOf ctrl2 Is PDSetting Then
-                            Dim ctrl3 As PDSetting = ctrl2
+                Dim controllingSetting As PDSetting = ctrl
+                If controllingSetting.DeviceSettingContainer.ControlingSettings IsNot Nothing AndAlso controllingSetting.DeviceSettingContainer.ControlingSettings.Count > 0 Then
+                    For Each otherControl In Panel.Controls
+                        If TypeOf otherControl Is PDSetting Then
+                            Dim dependentSetting As PDSetting = otherControl
                             ' ControledBy holds the index in _settings of the controlling
                             ' container. The dependent control follows its selected index, clamped
                             ' to its own last value. With index 4 and three values, it becomes 2.
-                            If ctrl3.DeviceSettingContainer.ControledBy = _settings.IndexOf(ctrl1.DeviceSettingContainer) Then
-                                If ctrl3.DeviceSettingContainer.Selected.SettingValues.Count - 1 < ctrl1.DeviceSettingContainer.Selected.SelectedSettingIndex Then
-                                    ctrl3.DeviceSettingContainer.Selected.SelectedSettingIndex = ctrl3.DeviceSettingContainer.Selected.SettingValues.Count - 1               'select the perevious
+                            If dependentSetting.DeviceSettingContainer.ControledBy = _settings.IndexOf(controllingSetting.DeviceSettingContainer) Then
+                                If dependentSetting.DeviceSettingContainer.Selected.SettingValues.Count - 1 < controllingSetting.DeviceSettingContainer.Selected.SelectedSettingIndex Then
+                                    dependentSetting.DeviceSettingContainer.Selected.SelectedSettingIndex = dependentSetting.DeviceSettingContainer.Selected.SettingValues.Count - 1               'select the perevious
                                 Else
-                                    ctrl3.DeviceSettingContainer.Selected.SelectedSettingIndex = ctrl1.DeviceSettingContainer.Selected.SelectedSettingIndex
+                                    dependentSetting.DeviceSettingContainer.Selected.SelectedSettingIndex = controllingSetting.DeviceSettingContainer.Selected.SelectedSettingIndex
                                 End If
                             End If
                         End If
                     Next
                 End If
-                ctrl1.UpdateSetting()
+                controllingSetting.UpdateSetting()
             End If
         Next
 
