@@ -134,21 +134,21 @@ Public Class Library
             ' folder is then ignored.
             asmPath = IO.Path.Combine(asmPath, _symbols_library)
             For Each bl As vdBlock In SharedLibraryDocument(asmPath).Blocks
-                Dim bl2 As vdBlock = bl.Clone(Nothing)
+                Dim blockCopy As vdBlock = bl.Clone(Nothing)
                 ' System symbols are marked "_system_", while frame blocks below get "system"
                 ' instead.
-                bl2.XProperties("_system_") = True
+                blockCopy.XProperties("_system_") = True
                 If addFillRectagnle Then
                     ' The fill rectangle spans the block's bounding box and goes in at index 0, so
                     ' it lies beneath the other entities. The loop below reaches it as well.
-                    Dim rect_fill As vdRect = New vdRect(doc, bl2.BoundingBox().Min(), bl2.BoundingBox().Width(), bl2.BoundingBox().Height(), 0)
+                    Dim rect_fill As vdRect = New vdRect(doc, blockCopy.BoundingBox().Min(), blockCopy.BoundingBox().Width(), blockCopy.BoundingBox().Height(), 0)
                     rect_fill.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
                     rect_fill.HatchProperties.Solid2dTransparency = 0
                     rect_fill.HatchProperties.DrawBoundary = False
                     rect_fill.Label = "_fill_"
-                    bl2.Entities.InsertAt(0, rect_fill)
+                    blockCopy.Entities.InsertAt(0, rect_fill)
                 End If
-                For Each f As vdFigure In bl2.Entities
+                For Each f As vdFigure In blockCopy.Entities
                     ' Zero width and ByBlock colour make each entity take its colour from the
                     ' inserting reference.
                     f.PenWidth = 0
@@ -191,15 +191,15 @@ Public Class Library
                 Next
                 ' There is no name check here, whereas custom blocks below are skipped when their
                 ' name already exists, so system symbols win over custom ones.
-                doc.Blocks.Add(bl2)
+                doc.Blocks.Add(blockCopy)
             Next
             ' The frame library is copied whole and unaltered, and only when the drawing has no
             ' "_frame_box" yet.
             If doc.Blocks.FindName("_frame_box") Is Nothing Then
                 For Each bl As vdBlock In SharedLibraryDocument(_frame_box).Blocks
-                    Dim bl2 As vdBlock = bl.Clone(Nothing)
-                    bl2.XProperties.Item("system") = True
-                    doc.Blocks.Add(bl2)
+                    Dim blockCopy As vdBlock = bl.Clone(Nothing)
+                    blockCopy.XProperties.Item("system") = True
+                    doc.Blocks.Add(blockCopy)
                 Next
             End If
             ' Plan is False on this path, so leaving here skips only the custom library.
@@ -208,16 +208,16 @@ Public Class Library
             asmPath = IO.Path.Combine(asmPath, _custom_symbols_library)
             For Each bl As vdBlock In SharedLibraryDocument(asmPath).Blocks
                 If doc.Blocks.FindName(bl.Name) Is Nothing Then
-                    Dim bl2 As vdBlock = bl.Clone(Nothing)
+                    Dim blockCopy As vdBlock = bl.Clone(Nothing)
                     If addFillRectagnle Then
-                        Dim rect_fill As vdRect = New vdRect(doc, bl2.BoundingBox().Min(), bl2.BoundingBox().Width(), bl2.BoundingBox().Height(), 0)
+                        Dim rect_fill As vdRect = New vdRect(doc, blockCopy.BoundingBox().Min(), blockCopy.BoundingBox().Width(), blockCopy.BoundingBox().Height(), 0)
                         rect_fill.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
                         rect_fill.HatchProperties.Solid2dTransparency = 0
                         rect_fill.HatchProperties.DrawBoundary = False
                         rect_fill.Label = "_fill_"
-                        bl2.Entities.InsertAt(0, rect_fill)
+                        blockCopy.Entities.InsertAt(0, rect_fill)
                     End If
-                    For Each f As vdFigure In bl2.Entities
+                    For Each f As vdFigure In blockCopy.Entities
                         f.PenWidth = 0
                         f.PenColor.ByBlock = True
                         If TypeOf f Is vdPolyline Then
@@ -252,7 +252,7 @@ Public Class Library
                             End If
                         End If
                     Next
-                    doc.Blocks.Add(bl2)
+                    doc.Blocks.Add(blockCopy)
                 End If
             Next
         End If
@@ -296,8 +296,8 @@ Public Class Library
                 ' check.
                 If Not doc.Layers.FindName("0") Is Nothing Then
                     For Each bl As vdBlock In lib_doc.Blocks
-                        Dim bl2 As vdBlock = bl.Clone(Nothing)
-                        doc.Blocks.Add(bl2)
+                        Dim blockCopy As vdBlock = bl.Clone(Nothing)
+                        doc.Blocks.Add(blockCopy)
                     Next
                 End If
             End If
