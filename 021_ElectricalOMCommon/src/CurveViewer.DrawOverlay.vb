@@ -47,12 +47,12 @@ Partial Public Class CurveViewer
                 If TypeOf item Is SelectivityItemGrid Then
                     center.x -= 6
                     center.y -= 1.15
-                    Dim t1 = New vdCircle(Me.ActiveDoc, center, 2.5)
-                    DrawMark(t1, render)
+                    Dim symbolCircle = New vdCircle(Me.ActiveDoc, center, 2.5)
+                    DrawMark(symbolCircle, render)
                     ' The grid line runs from center.y + 13.6 (2.75 + 2.5 + 3.35 + 5) to
                     ' center.y + 17.35 (2.5 + 3.35 + 11.5).
-                    Dim l3 = New vdLine(Me.ActiveDoc, New gPoint(center.x, center.y + 2.75 + 2.5 + 3.35 + 5, 0), New gPoint(center.x, center.y + 2.5 + 3.35 + 11.5, 0))
-                    DrawMark(l3, render)
+                    Dim symbolLine = New vdLine(Me.ActiveDoc, New gPoint(center.x, center.y + 2.75 + 2.5 + 3.35 + 5, 0), New gPoint(center.x, center.y + 2.5 + 3.35 + 11.5, 0))
+                    DrawMark(symbolLine, render)
                 ElseIf TypeOf item Is SelectivityItemTransformer Then
                     center.x -= 6
                     center.y += -1
@@ -66,19 +66,19 @@ Partial Public Class CurveViewer
                     DrawMark(swcircle1, render)
 
                     ' Runs from center.y + 6.75 to center.y + 16.35.
-                    Dim l3 = New vdLine(Me.ActiveDoc, New gPoint(center.x, center.y + 2.75 + 4, 0), New gPoint(center.x, center.y + 2.5 + 3.35 + 10.5, 0))
-                    DrawMark(l3, render)
+                    Dim symbolLine = New vdLine(Me.ActiveDoc, New gPoint(center.x, center.y + 2.75 + 4, 0), New gPoint(center.x, center.y + 2.5 + 3.35 + 10.5, 0))
+                    DrawMark(symbolLine, render)
                 ElseIf TypeOf item Is SelectivityItemInrushCurve Then
                     center.x -= 6
                     center.y -= 0.75
-                    Dim t1 = New vdCircle(Me.ActiveDoc, center, Me.DeltaTHead)
-                    DrawMark(t1, render)
+                    Dim symbolCircle = New vdCircle(Me.ActiveDoc, center, Me.DeltaTHead)
+                    DrawMark(symbolCircle, render)
                 End If
                 ' Grid items already have their own line, so only the other items get the stub
                 ' from y + 2.75 to y + 5.85.
                 If Not TypeOf item Is SelectivityItemGrid Then
-                    Dim l3 = New vdLine(Me.ActiveDoc, New gPoint(center.x, center.y + 2.75, 0), New gPoint(center.x, center.y + 2.5 + 3.35, 0))
-                    DrawMark(l3, render)
+                    Dim symbolLine = New vdLine(Me.ActiveDoc, New gPoint(center.x, center.y + 2.75, 0), New gPoint(center.x, center.y + 2.5 + 3.35, 0))
+                    DrawMark(symbolLine, render)
                 End If
             Next
         End If
@@ -188,19 +188,19 @@ Partial Public Class CurveViewer
                     zsiLine.HighLight = True
                     DrawMark(zsiLine, render)
 
-                    Dim t1 = New vdCircle(Me.ActiveDoc, zsiLine.VertexList(0).AsgPoint(), 1)
+                    Dim firstDot = New vdCircle(Me.ActiveDoc, zsiLine.VertexList(0).AsgPoint(), 1)
                     ' The dots start on the first and last vertex, then move DeltaTHead in
                     ' from the open end of the bracket.
-                    t1.Center.x = maxx - Me.DeltaTHead
-                    t1.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
-                    t1.HatchProperties.FillColor.SystemColor = Color.Green
-                    DrawMark(t1, render)
+                    firstDot.Center.x = maxx - Me.DeltaTHead
+                    firstDot.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
+                    firstDot.HatchProperties.FillColor.SystemColor = Color.Green
+                    DrawMark(firstDot, render)
 
-                    Dim t12 = New vdCircle(Me.ActiveDoc, zsiLine.VertexList.Last.AsgPoint(), 1)
-                    t12.Center.x = maxx - Me.DeltaTHead
-                    t12.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
-                    t12.HatchProperties.FillColor.SystemColor = Color.Green
-                    DrawMark(t12, render)
+                    Dim lastDot = New vdCircle(Me.ActiveDoc, zsiLine.VertexList.Last.AsgPoint(), 1)
+                    lastDot.Center.x = maxx - Me.DeltaTHead
+                    lastDot.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
+                    lastDot.HatchProperties.FillColor.SystemColor = Color.Green
+                    DrawMark(lastDot, render)
 
 
                     Dim zsiText = New vdText(Me.ActiveDoc, "ZSI", zsiLine.BoundingBox.MidPoint, Me.DeltaTHead)
