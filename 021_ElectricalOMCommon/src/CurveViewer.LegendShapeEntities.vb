@@ -44,14 +44,14 @@ Partial Public Class CurveViewer
                         ' For LegendMax (100, 50), the cross spans x 93..95 and y 46..48 around
                         ' (94, 47). The stem runs at x 94 from 43.75 to 50.75, and the device
                         ' number starts at (91, 46.25).
-                        Dim l1 As New MiviTro.Professional.vdFigures.vdLine(Document, New MiviTro.Geometry.gPoint(LegendMax.x - 1 - 6, LegendMax.y - 1 - 3, 0), New MiviTro.Geometry.gPoint(LegendMax.x + 1 - 6, LegendMax.y + 1 - 3, 0))
-                        Dim l2 As New MiviTro.Professional.vdFigures.vdLine(Document, New MiviTro.Geometry.gPoint(LegendMax.x - 1 - 6, LegendMax.y + 1 - 3, 0), New MiviTro.Geometry.gPoint(LegendMax.x + 1 - 6, LegendMax.y - 1 - 3, 0))
-                        Dim l3 As New MiviTro.Professional.vdFigures.vdLine(Document, New MiviTro.Geometry.gPoint(LegendMax.x - 6, LegendMax.y - 6.25, 0), New MiviTro.Geometry.gPoint(LegendMax.x - 6, LegendMax.y + 0.75, 0))
-                        Dim l4 As New MiviTro.Professional.vdFigures.vdText(Document, CStr(se._DeviceNo), New MiviTro.Geometry.gPoint(LegendMax.x - 6 - 3, LegendMax.y + 1 - 4.75, 0), 1.5)
-                        Entities.Add(l1)
-                        Entities.Add(l2)
-                        Entities.Add(l3)
-                        Entities.Add(l4)
+                        Dim crossLine1 As New MiviTro.Professional.vdFigures.vdLine(Document, New MiviTro.Geometry.gPoint(LegendMax.x - 1 - 6, LegendMax.y - 1 - 3, 0), New MiviTro.Geometry.gPoint(LegendMax.x + 1 - 6, LegendMax.y + 1 - 3, 0))
+                        Dim crossLine2 As New MiviTro.Professional.vdFigures.vdLine(Document, New MiviTro.Geometry.gPoint(LegendMax.x - 1 - 6, LegendMax.y + 1 - 3, 0), New MiviTro.Geometry.gPoint(LegendMax.x + 1 - 6, LegendMax.y - 1 - 3, 0))
+                        Dim stemLine As New MiviTro.Professional.vdFigures.vdLine(Document, New MiviTro.Geometry.gPoint(LegendMax.x - 6, LegendMax.y - 6.25, 0), New MiviTro.Geometry.gPoint(LegendMax.x - 6, LegendMax.y + 0.75, 0))
+                        Dim deviceNoText As New MiviTro.Professional.vdFigures.vdText(Document, CStr(se._DeviceNo), New MiviTro.Geometry.gPoint(LegendMax.x - 6 - 3, LegendMax.y + 1 - 4.75, 0), 1.5)
+                        Entities.Add(crossLine1)
+                        Entities.Add(crossLine2)
+                        Entities.Add(stemLine)
+                        Entities.Add(deviceNoText)
 
                         Dim t As New vdMText(Document, ManualLegendText, LegendMax, 1.25)
                         t.BackgroundMaskBorder = True
@@ -707,12 +707,12 @@ Partial Public Class CurveViewer
                             If CurveInstance.Element IsNot Nothing AndAlso TypeOf CurveInstance.Element Is Windows.Forms.TreeNode Then
                                 bname = CurveInstance.Element.Description
                             End If
-                            Dim t5 = New vdText(Document, bname, gPoint.MidPoint(l1.StartPoint, l1.EndPoint), t_factor)
-                            t5.InsertionPoint.x = Box.InsertionPoint.x
-                            t5.InsertionPoint.y -= (1 * t_factor + 1.75)
-                            t5.PenColor.SystemColor = Drawing.Color.Black
-                            t5.Update()
-                            Entities.Add(t5)
+                            Dim blockNameText = New vdText(Document, bname, gPoint.MidPoint(l1.StartPoint, l1.EndPoint), t_factor)
+                            blockNameText.InsertionPoint.x = Box.InsertionPoint.x
+                            blockNameText.InsertionPoint.y -= (1 * t_factor + 1.75)
+                            blockNameText.PenColor.SystemColor = Drawing.Color.Black
+                            blockNameText.Update()
+                            Entities.Add(blockNameText)
 
                             Dim l4 = New vdLine(Document, l1.EndPoint, l1.EndPoint)
                             l4.EndPoint.y -= _Box.Height / 3
@@ -776,11 +776,11 @@ Partial Public Class CurveViewer
                             If CurveInstance.Element IsNot Nothing AndAlso TypeOf CurveInstance.Element Is Windows.Forms.TreeNode Then
                                 bname = CurveInstance.Element.Description
                             End If
-                            Dim t5 = New vdText(Document, bname, _SymbolKind.BoundingBox.MidPoint, t_factor)
-                            t5.InsertionPoint.x = Origin.x
-                            t5.InsertionPoint.y -= (2 * t_factor)
-                            t5.PenColor.SystemColor = Drawing.Color.Black
-                            Entities.Add(t5)
+                            Dim blockNameText = New vdText(Document, bname, _SymbolKind.BoundingBox.MidPoint, t_factor)
+                            blockNameText.InsertionPoint.x = Origin.x
+                            blockNameText.InsertionPoint.y -= (2 * t_factor)
+                            blockNameText.PenColor.SystemColor = Drawing.Color.Black
+                            Entities.Add(blockNameText)
                             Entities.Add(_SymbolKind)
                             _HeightEntities.Add(_SymbolKind.Clone(Document))
                             figures.Add(_SymbolKind)
