@@ -350,24 +350,24 @@ Partial Public Class CertificateForm
                 End With
             End If
         End If
-        Dim ff = New EmailPdf
-        ff.TextBoxEx1.Text = my_from_email
-        ff.TextBoxEx2.Text = to_email
-        If ff.ShowDialog(Me) = DialogResult.OK Then
+        Dim emailDialog = New EmailPdf
+        emailDialog.TextBoxEx1.Text = my_from_email
+        emailDialog.TextBoxEx2.Text = to_email
+        If emailDialog.ShowDialog(Me) = DialogResult.OK Then
             Try
                 ' The sender typed in the dialog is remembered as the next default, unless a
                 ' company e-mail overrides it again.
-                settings_key.SetValue("UK_Forms_EmailPdf", ff.TextBoxEx1.Text)
+                settings_key.SetValue("UK_Forms_EmailPdf", emailDialog.TextBoxEx1.Text)
                 Dim message = New MimeMessage()
                 ' Mail clients that honour the X-Unsent header open the saved .eml as an unsent
                 ' draft, so the user can still edit and send it rather than seeing a received
                 ' message.
                 message.Headers.Add("X-Unsent", "1")
-                Dim ggg As New MailboxAddress(String.Empty, ff.TextBoxEx1.Text)
-                message.From.Add(ggg)
+                Dim fromAddress As New MailboxAddress(String.Empty, emailDialog.TextBoxEx1.Text)
+                message.From.Add(fromAddress)
 
-                Dim ggg2 As New MailboxAddress(String.Empty, ff.TextBoxEx2.Text)
-                message.To.Add(ggg2)
+                Dim toAddress As New MailboxAddress(String.Empty, emailDialog.TextBoxEx2.Text)
+                message.To.Add(toAddress)
 
                 message.Subject = GetCertificateTypeDescription(c.Type) & ": " & c.CertificateNumber
 
