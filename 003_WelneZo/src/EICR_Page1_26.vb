@@ -232,8 +232,8 @@ Public Class EICR_Page1_26
         End If
 
         If True Then
-            Dim dd = New DevExpress.XtraBars.PopupMenu()
-            dd.Manager = BarManager1
+            Dim extentMenu = New DevExpress.XtraBars.PopupMenu()
+            extentMenu.Manager = BarManager1
             Dim i = 0
             ' Same as the purpose menu: choosing an entry replaces the whole extent text with its
             ' caption.
@@ -242,13 +242,13 @@ Public Class EICR_Page1_26
                 BarManager1.Items.Add(bci)
                 AddHandler bci.ItemClick, AddressOf ExtentOfTheInstallation_ItemClick
 
-                dd.AddItem(bci)
-                dd.Name = "pp2_" & i
+                extentMenu.AddItem(bci)
+                extentMenu.Name = "pp2_" & i
                 BarManager1.Items.Add(bci)
                 i += 1
             Next
 
-            DropDownButton2.DropDownControl = dd
+            DropDownButton2.DropDownControl = extentMenu
         End If
 
         BarManager1.EndUpdate()
