@@ -235,10 +235,10 @@ Public Class EICR_TabPages_26
         If ObservationPdfs.Count > 0 Then
             Dim lstmerge As New List(Of String)
             lstmerge.Add(f)
-            For Each f2 In ObservationPdfs
+            For Each observationPdf In ObservationPdfs
                 ' Linked certificate files that were not written are left out of the merge.
-                If IO.File.Exists (f2) Then
-                    lstmerge.add(f2)
+                If IO.File.Exists (observationPdf) Then
+                    lstmerge.add(observationPdf)
                 End If
             Next
             ' From here f is the merged report, so the cover and supporting PDFs wrap it together.
@@ -262,8 +262,8 @@ Public Class EICR_TabPages_26
         If lst.Count <= 1 Then
             frm1.reportFile = ElectricalOMCommon.pdfFunctions.EncryptPDF(f, frm1._allowprint, True)
         Else
-            Dim ff = pdfFunctions.CreateMergedPDF(Directories.Dir.Reporting.ToString & getGUID(False) & ".pdf", lst, frm1._allowprint, False)
-            frm1.reportFile = ElectricalOMCommon.pdfFunctions.EncryptPDF(ff, frm1._allowprint, True)
+            Dim mergedPdf = pdfFunctions.CreateMergedPDF(Directories.Dir.Reporting.ToString & getGUID(False) & ".pdf", lst, frm1._allowprint, False)
+            frm1.reportFile = ElectricalOMCommon.pdfFunctions.EncryptPDF(mergedPdf, frm1._allowprint, True)
         End If
         Me.Cursor = Cursors.Default
 
