@@ -389,12 +389,12 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
         f.ActSelection = True
         Dim dr As DialogResult = f.ShowDialog
         If dr = System.Windows.Forms.DialogResult.OK Then
-            Dim rr As DataSetUKForms.ClientRow = f.GetSelection()
-            If rr IsNot Nothing Then
-                _cert.AssociatedClientID = rr.ID
-                TextEditClient.Text = rr.Description
-                TextEditClientAddress.Text = UKForms.GetAddress(rr)
-                TextEditPostCode.Text = rr.PostCode
+            Dim selectedClient As DataSetUKForms.ClientRow = f.GetSelection()
+            If selectedClient IsNot Nothing Then
+                _cert.AssociatedClientID = selectedClient.ID
+                TextEditClient.Text = selectedClient.Description
+                TextEditClientAddress.Text = UKForms.GetAddress(selectedClient)
+                TextEditPostCode.Text = selectedClient.PostCode
             End If
         End If
         f.Dispose()
@@ -410,12 +410,12 @@ Partial Public Class ElectricalInstalltionCertifiacatePage1_22
         f.ActSelection = True
         Dim dr As DialogResult = f.ShowDialog
         If dr = System.Windows.Forms.DialogResult.OK Then
-            Dim rr As DataSetUKForms.AddressesRow = f.GetSelection
-            If rr IsNot Nothing Then
-                _cert.AssociatedAddressID = rr.ID
-                TextEditInstallationAddress.Text = rr.Installation & " " & ControlChars.NewLine & UKForms.GetAddress(rr)
-                TextEditInstallationReference.Text = rr.Occupier
-                TextEditInstallationPostCode.Text = rr.PostCode
+            Dim selectedAddress As DataSetUKForms.AddressesRow = f.GetSelection
+            If selectedAddress IsNot Nothing Then
+                _cert.AssociatedAddressID = selectedAddress.ID
+                TextEditInstallationAddress.Text = selectedAddress.Installation & " " & ControlChars.NewLine & UKForms.GetAddress(selectedAddress)
+                TextEditInstallationReference.Text = selectedAddress.Occupier
+                TextEditInstallationPostCode.Text = selectedAddress.PostCode
             End If
         End If
         f.Dispose()
