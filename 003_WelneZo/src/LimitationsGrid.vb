@@ -292,33 +292,33 @@ Public Class LimitationsGrid
                 ' Navigation only works when a condition report form was passed to init. Each
                 ' limitation's _Ref decides which page and row are shown.
                 If TypeOf _CertificateForm Is EICR_TabPages Then
-                    Dim vv As EICR_TabPages = _CertificateForm
+                    Dim eicrPages As EICR_TabPages = _CertificateForm
                     Dim limitEncla = CType(GridControl1.DataSource(GridView1.GetDataSourceRowIndex(e.RowHandle)), Limitation)
                     If TypeOf limitEncla._Ref Is DBTest Then
-                        vv.DB_TestResults1.ComboboxDBs.SelectedItem = limitEncla._Ref
-                        vv.TabPane1.SelectedPage = vv.TabNavigationPageDBs
+                        eicrPages.DB_TestResults1.ComboboxDBs.SelectedItem = limitEncla._Ref
+                        eicrPages.TabPane1.SelectedPage = eicrPages.TabNavigationPageDBs
                     ElseIf TypeOf limitEncla._Ref Is DBRow Then
                         ' The board is selected first, because the focused row is the circuit's
                         ' index within that board's DBRows.
-                        vv.DB_TestResults1.ComboboxDBs.SelectedItem = CType(limitEncla._Ref, DBRow).Owner
-                        vv.DB_TestResults1.BandedGridView1.FocusedRowHandle = CType(limitEncla._Ref, DBRow).Owner.DBRows.IndexOf(CType(limitEncla._Ref, DBRow))
+                        eicrPages.DB_TestResults1.ComboboxDBs.SelectedItem = CType(limitEncla._Ref, DBRow).Owner
+                        eicrPages.DB_TestResults1.BandedGridView1.FocusedRowHandle = CType(limitEncla._Ref, DBRow).Owner.DBRows.IndexOf(CType(limitEncla._Ref, DBRow))
 
-                        vv.TabPane1.SelectedPage = vv.TabNavigationPageDBs
+                        eicrPages.TabPane1.SelectedPage = eicrPages.TabNavigationPageDBs
                     ElseIf TypeOf limitEncla._Ref Is LimitationCircuitReference Then
-                        vv.DB_TestResults1.ComboboxDBs.SelectedItem = CType(limitEncla._Ref, LimitationCircuitReference).DBrow.Owner
-                        vv.DB_TestResults1.BandedGridView1.FocusedRowHandle = CType(limitEncla._Ref, LimitationCircuitReference).DBrow.Owner.DBRows.IndexOf(CType(limitEncla._Ref, LimitationCircuitReference).DBrow)
+                        eicrPages.DB_TestResults1.ComboboxDBs.SelectedItem = CType(limitEncla._Ref, LimitationCircuitReference).DBrow.Owner
+                        eicrPages.DB_TestResults1.BandedGridView1.FocusedRowHandle = CType(limitEncla._Ref, LimitationCircuitReference).DBrow.Owner.DBRows.IndexOf(CType(limitEncla._Ref, LimitationCircuitReference).DBrow)
 
-                        vv.TabPane1.SelectedPage = vv.TabNavigationPageDBs
+                        eicrPages.TabPane1.SelectedPage = eicrPages.TabNavigationPageDBs
 
                     ElseIf TypeOf limitEncla._Ref Is InspectedItem Then
                         If TypeOf CType(limitEncla._Ref, InspectedItem)._Ref Is CertificateBase Then
                             ' The row to focus is the item's index in the schedule grid's data
                             ' source.
-                            vv.ScheduleOfInspectionItemsCondition1.GridView1.FocusedRowHandle = vv.ScheduleOfInspectionItemsCondition1.GridControl1.DataSource.IndexOf(limitEncla._Ref)
-                            vv.TabPane1.SelectedPage = vv.TabNavigationInspection
+                            eicrPages.ScheduleOfInspectionItemsCondition1.GridView1.FocusedRowHandle = eicrPages.ScheduleOfInspectionItemsCondition1.GridControl1.DataSource.IndexOf(limitEncla._Ref)
+                            eicrPages.TabPane1.SelectedPage = eicrPages.TabNavigationInspection
                         ElseIf TypeOf CType(limitEncla._Ref, InspectedItem)._Ref Is DBTest Then
-                            vv.DB_TestResults1.ComboboxDBs.SelectedItem = CType(limitEncla._Ref, InspectedItem)._Ref
-                            vv.TabPane1.SelectedPage = vv.TabNavigationPageDBs
+                            eicrPages.DB_TestResults1.ComboboxDBs.SelectedItem = CType(limitEncla._Ref, InspectedItem)._Ref
+                            eicrPages.TabPane1.SelectedPage = eicrPages.TabNavigationPageDBs
 
                         End If
 
