@@ -296,16 +296,16 @@ Public Class CreateCertificate
             ' The value must contain ":". A non-numeric part makes CInt throw, which is swallowed
             ' and keeps the default selection.
             If rKey.GetValue("UKForms_TreeSelection") IsNot Nothing AndAlso rKey.GetValue("UKForms_TreeSelection").ToString.Contains(":") Then
-                Dim id1 As Integer = CInt(rKey.GetValue("UKForms_TreeSelection").ToString.Split(":")(0))
-                Dim id2 As Integer = CInt(rKey.GetValue("UKForms_TreeSelection").ToString.Split(":")(1))
+                Dim standardTag As Integer = CInt(rKey.GetValue("UKForms_TreeSelection").ToString.Split(":")(0))
+                Dim certificateTag As Integer = CInt(rKey.GetValue("UKForms_TreeSelection").ToString.Split(":")(1))
                 For Each t As TreeNode In TreeView1.Nodes
                     ' Late-bound comparison of the Object tag with the Integer. Exit For leaves
                     ' only the inner loop, which is enough because each standard appears once at
                     ' top level.
-                    If t.Tag = id1 Then
-                        For Each t1 As TreeNode In t.Nodes
-                            If t1.Tag = id2 Then
-                                TreeView1.SelectedNode = t1
+                    If t.Tag = standardTag Then
+                        For Each certificateNode As TreeNode In t.Nodes
+                            If certificateNode.Tag = certificateTag Then
+                                TreeView1.SelectedNode = certificateNode
                                 Exit For
                             End If
                         Next
@@ -463,10 +463,10 @@ Public Class CreateCertificate
             Dim est As EnumStandard = If(FromCertificate.IsEmergencyLighting2025, EnumStandard.BS5266_1_2025, EnumStandard.BS_5256_1_2017)
             For Each n As TreeNode In TreeView1.Nodes
                 If CInt(n.Tag) = est Then
-                    For Each n1 As TreeNode In n.Nodes
-                        If CInt(n1.Tag) = FromCertificate.Category Then
-                            TreeView1.SelectedNode = n1
-                            n1.EnsureVisible()
+                    For Each certificateNode As TreeNode In n.Nodes
+                        If CInt(certificateNode.Tag) = FromCertificate.Category Then
+                            TreeView1.SelectedNode = certificateNode
+                            certificateNode.EnsureVisible()
                             Exit Sub
                         End If
                     Next
@@ -474,79 +474,79 @@ Public Class CreateCertificate
             Next
         End If
         For Each n As TreeNode In TreeView1.Nodes
-            For Each n1 As TreeNode In n.Nodes
+            For Each certificateNode As TreeNode In n.Nodes
                 ' Children of fire alarm and emergency lighting nodes carry
                 ' EnumCertificateCategory tags, so for them ect is just the raw integer cast to
                 ' EnumCertificateType.
                 Dim est As EnumStandard = CType(n.Tag, EnumStandard)
-                Dim ect As ElectricalOMCommon.CertificateBase.EnumCertificateType = CType(n1.Tag, ElectricalOMCommon.CertificateBase.EnumCertificateType)
+                Dim ect As ElectricalOMCommon.CertificateBase.EnumCertificateType = CType(certificateNode.Tag, ElectricalOMCommon.CertificateBase.EnumCertificateType)
 
                 ' For each edition, both the EIC and EICR categories select that edition's
                 ' Electrical Installation Certificate child. The _Minor categories select its
                 ' Condition Report child, and MINOR categories select its Minor Works child.
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2026 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2026 Then
                     If est = EnumStandard.BS7671_2026 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2026_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2026_Minor Then
                     If est = EnumStandard.BS7671_2026 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2024 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2024 Then
                     If est = EnumStandard.BS7671_2024 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2024_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2024_Minor Then
                     If est = EnumStandard.BS7671_2024 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.MINOR_2024 Then
                     If est = EnumStandard.BS7671_2024 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2022 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2022 Then
                     If est = EnumStandard.BS7671_2022 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2022_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2022_Minor Then
                     If est = EnumStandard.BS7671_2022 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.MINOR_2022 Then
                     If est = EnumStandard.BS7671_2022 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_Domestic OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC Then
                     If est = EnumStandard.BS7671_2018 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_Minor OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_Minor Then
                     If est = EnumStandard.BS7671_2018 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallationConditionReport Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.MINOR Then
                     If est = EnumStandard.BS7671_2018 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
@@ -554,13 +554,13 @@ Public Class CreateCertificate
                 ' could match, the 2025 node is reached first.
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_COMMISSIONING Then
                     If est = EnumStandard.BS5839_1_2017 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.FireDetection Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.FireAlarm_COMMISSIONING Then
                     If est = EnumStandard.BS5839_1_2025 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.FireDetection Then
-                        TreeView1.SelectedNode = n1
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 End If
@@ -570,11 +570,11 @@ Public Class CreateCertificate
         ' the tag came from. The first child in tree order with an equal value wins.
         If TreeView1.SelectedNode Is Nothing Then
             For Each n As TreeNode In TreeView1.Nodes
-                For Each n1 As TreeNode In n.Nodes
+                For Each certificateNode As TreeNode In n.Nodes
                     Dim iStandard As Integer = CInt(n.Tag)
-                    Dim iReportType As Integer = CInt(n1.Tag)
-                    If FromCertificate.Category = n1.Tag Then
-                        TreeView1.SelectedNode = n1
+                    Dim iReportType As Integer = CInt(certificateNode.Tag)
+                    If FromCertificate.Category = certificateNode.Tag Then
+                        TreeView1.SelectedNode = certificateNode
                         Exit Sub
                     End If
                 Next
