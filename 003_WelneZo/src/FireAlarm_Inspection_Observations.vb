@@ -628,7 +628,7 @@ Public Class FireAlarm_Inspection_Observations
 
     Public Function getReportFireAlarm() As ObservationsReport_26
         Dim ds As New ObservationsDataSet
-        Dim ii As Integer = 0
+        Dim addedRows As Integer = 0
         Dim C1T As Integer, C2T As Integer, C3T As Integer, FIT As Integer, RT As Integer
         For Each o As DBObservation In GridControl1.DataSource
             If o IsNot Nothing Then
@@ -665,7 +665,7 @@ Public Class FireAlarm_Inspection_Observations
                 End If
 
                 ds.Observations.AddObservationsRow(r)
-                ii += 1
+                addedRows += 1
             End If
         Next
 
