@@ -139,9 +139,9 @@ Public Class EIC_TabPages_26
             Next
             _parent.AddLimitationsNodesAndAttachmentsToReport(r)
 
-            Dim r1 As New DOMESTIC_ELECTRICAL_INSTALLATION_CERTIFICATE_Guildance_Report_26
-            r1.CreateDocument()
-            r.Pages.AddRange(r1.Pages)
+            Dim guidanceReport As New DOMESTIC_ELECTRICAL_INSTALLATION_CERTIFICATE_Guildance_Report_26
+            guidanceReport.CreateDocument()
+            r.Pages.AddRange(guidanceReport.Pages)
             ' This is set after all pages are merged so numbering runs across the appended
             ' reports.
             r.PrintingSystem.ContinuousPageNumbering = True
@@ -254,9 +254,9 @@ Public Class EIC_TabPages_26
                 End If
             Next
             _parent.AddLimitationsNodesAndAttachmentsToReport(r)
-            Dim r1 As New DOMESTIC_ELECTRICAL_INSTALLATION_CERTIFICATE_Guildance_Report_26
-            r1.CreateDocument()
-            r.Pages.AddRange(r1.Pages)
+            Dim guidanceReport As New DOMESTIC_ELECTRICAL_INSTALLATION_CERTIFICATE_Guildance_Report_26
+            guidanceReport.CreateDocument()
+            r.Pages.AddRange(guidanceReport.Pages)
             r.PrintingSystem.ContinuousPageNumbering = True
             Me.Cursor = Cursors.WaitCursor
             Dim f As String = ElectricalOMCommon.Directories.Dir.Reporting.ToString & ElectricalOMCommon.Functions.getGUID(False) & ".pdf"
