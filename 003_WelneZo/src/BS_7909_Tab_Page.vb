@@ -76,11 +76,11 @@ Public Class BS_7909_Tab_Page
     ' Each distribution board test is its own G2 report. Its pages are appended after the main
     ' report's document has been created.
     For Each t In c.DBTests
-      Dim r1 As New BS7909_G2_Report
-      r1.DataSource = {t}
-      r1.Parameters("Color").Value = c.Color.ToArgb
-      r1.CreateDocument()
-      report.Pages.AddRange(r1.Pages)
+      Dim g2Report As New BS7909_G2_Report
+      g2Report.DataSource = {t}
+      g2Report.Parameters("Color").Value = c.Color.ToArgb
+      g2Report.CreateDocument()
+      report.Pages.AddRange(g2Report.Pages)
     Next
 
     _parent.AddLimitationsNodesAndAttachmentsToReport(report)
