@@ -168,8 +168,8 @@ Partial Public Class element
             End If
             ' SPD circuits keep their values.
             If SPD Then Exit Property
-            Dim m = ___main
-            If m Is Nothing Then Exit Property
+            Dim mainForm = ___main
+            If mainForm Is Nothing Then Exit Property
             Dim undoId As Integer
             ' Every early exit comes before BeginUndo. Once the undo group is open, nothing
             ' returns before EndUndo, so the two stay paired.
@@ -207,8 +207,8 @@ Partial Public Class element
             End With
             CType(TreeView, Tree.TreeView)._RaiseNeedsEndUndo(undoId)
             CType(TreeView, Tree.TreeView)._RaiseNeedsUpdateCalcs()
-            m.is_save()
-            m.RedrawSchematic()
+            mainForm.is_save()
+            mainForm.RedrawSchematic()
         End Set
     End Property
 
@@ -232,8 +232,8 @@ Partial Public Class element
                 Exit Property
             End If
             If SPD Then Exit Property
-            Dim m = ___main
-            If m Is Nothing Then Exit Property
+            Dim mainForm = ___main
+            If mainForm Is Nothing Then Exit Property
             Dim undoId As Integer
             CType(TreeView, Tree.TreeView)._RaiseNeedsBeginUndo("InfoNECLoadCurrent", True, undoId)
 
@@ -261,8 +261,8 @@ Partial Public Class element
             End With
             CType(TreeView, Tree.TreeView)._RaiseNeedsEndUndo(undoId)
             CType(TreeView, Tree.TreeView)._RaiseNeedsUpdateCalcs()
-            m.is_save()
-            m.RedrawSchematic()
+            mainForm.is_save()
+            mainForm.RedrawSchematic()
         End Set
     End Property
 
@@ -278,16 +278,16 @@ Partial Public Class element
         Set(value As Boolean)
             If TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.FC Then Return
             If value = NECContLoad Then Return
-            Dim m = ___main
-            If m Is Nothing Then Exit Property
+            Dim mainForm = ___main
+            If mainForm Is Nothing Then Exit Property
             Dim undoId As Integer
             CType(TreeView, Tree.TreeView)._RaiseNeedsBeginUndo("InfoNECContLoad", True, undoId)
             _add_undo_item(New Tree.ProperyUndoAction(Me, NameOf(InfoNECContLoad), NECContLoad))
             NECContLoad = value
             CType(TreeView, Tree.TreeView)._RaiseNeedsEndUndo(undoId)
             CType(TreeView, Tree.TreeView)._RaiseNeedsUpdateCalcs()
-            m.is_save()
-            m.RedrawSchematic()
+            mainForm.is_save()
+            mainForm.RedrawSchematic()
         End Set
     End Property
 
@@ -323,8 +323,8 @@ Partial Public Class element
                 Exit Property
             End If
             If SPD Then Exit Property
-            Dim m = ___main
-            If m Is Nothing Then Exit Property
+            Dim mainForm = ___main
+            If mainForm Is Nothing Then Exit Property
             Dim undoId As Integer
             CType(TreeView, Tree.TreeView)._RaiseNeedsBeginUndo("PfProb", True, undoId)
             With Me
@@ -352,8 +352,8 @@ Partial Public Class element
             End With
             CType(TreeView, Tree.TreeView)._RaiseNeedsEndUndo(undoId)
             CType(TreeView, Tree.TreeView)._RaiseNeedsUpdateCalcs()
-            m.is_save()
-            m.RedrawSchematic()
+            mainForm.is_save()
+            mainForm.RedrawSchematic()
         End Set
     End Property
 

@@ -397,9 +397,9 @@ Partial Public Class element
             If _IsActiveSaved <> _val Then
                 Dim old_updated As Boolean = False
                 Dim TreeView1 As Tree.TreeView = DirectCast(Me.TreeView, Tree.TreeView)
-                Dim _main1 As Object = ___main
+                Dim mainForm As Object = ___main
                 ' Without ___main the value is not changed at all and no undo group is opened.
-                If _main1 Is Nothing Then Exit Property
+                If mainForm Is Nothing Then Exit Property
                 Dim undo_id As Integer
                 If TreeView1 IsNot Nothing Then
                     ' The undo group is opened before IsActiveSaved is set, so its undo item lands
@@ -416,15 +416,15 @@ Partial Public Class element
                     If TypeOf Me Is ElectricalOMCommon.db Then
                         ' flag_load is zeroed while the check box is set, then restored to its
                         ' previous value.
-                        Dim temp As Integer = _main1.DBCircuitEditor1.flag_load
-                        _main1.DBCircuitEditor1.flag_load = 0
-                        _main1.DBCircuitEditor1.CheckBoxIsActive.Checked = _IsActiveSaved
-                        _main1.DBCircuitEditor1.flag_load = temp
+                        Dim savedFlagLoad As Integer = mainForm.DBCircuitEditor1.flag_load
+                        mainForm.DBCircuitEditor1.flag_load = 0
+                        mainForm.DBCircuitEditor1.CheckBoxIsActive.Checked = _IsActiveSaved
+                        mainForm.DBCircuitEditor1.flag_load = savedFlagLoad
                     Else
-                        Dim temp As Integer = _main1.FinalCircuitEditor1.flag_load
-                        _main1.FinalCircuitEditor1.flag_load = 0
-                        _main1.FinalCircuitEditor1.CheckBoxIsActive.Checked = _IsActiveSaved
-                        _main1.FinalCircuitEditor1.flag_load = temp
+                        Dim savedFlagLoad As Integer = mainForm.FinalCircuitEditor1.flag_load
+                        mainForm.FinalCircuitEditor1.flag_load = 0
+                        mainForm.FinalCircuitEditor1.CheckBoxIsActive.Checked = _IsActiveSaved
+                        mainForm.FinalCircuitEditor1.flag_load = savedFlagLoad
                     End If
                 Catch ex As Exception
 
@@ -434,13 +434,13 @@ Partial Public Class element
                     TreeView1._RaiseNeedsEndUndo(undo_id)
                 End If
 
-                ' _main1 is Object, so these calls are late-bound and are checked only at run
+                ' mainForm is Object, so these calls are late-bound and are checked only at run
                 ' time.
-                _main1.updatecalcs()
-                _main1.RedrawSchematic()
+                mainForm.updatecalcs()
+                mainForm.RedrawSchematic()
                 If old_updated Then
                     Call Me._set_node_text(Me, False)
-                    _main1.is_save()
+                    mainForm.is_save()
                 End If
 
             End If

@@ -117,13 +117,13 @@ Overridable Property ShowLengthProp As Boolean
                 ' Begin and end bracket the change as one undo step named "Show Length". The undo lock
                 ' from begin must be passed to end.
                 If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsBeginUndo("Show Length", False, undoLock)
-                Dim o As Object = ___main
+                Dim mainForm As Object = ___main
                 ' Without a main object the value is not changed at all, but the undo bracket
                 ' still opens and closes.
-                If o IsNot Nothing Then
+                If mainForm IsNot Nothing Then
                     ShowLength = value
-                    o.is_save()
-                    o.RedrawSchematic()
+                    mainForm.is_save()
+                    mainForm.RedrawSchematic()
                 End If
                 If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsEndUndo(undoLock)
             End If
@@ -146,11 +146,11 @@ Overridable Property ShowMethodProp As Boolean
                 ' This is the same bracketing as ShowLengthProp, with undo step name "Show
                 ' Method".
                 If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsBeginUndo("Show Method", False, undoLock)
-                Dim o As Object = ___main
-                If o IsNot Nothing Then
+                Dim mainForm As Object = ___main
+                If mainForm IsNot Nothing Then
                     ShowMethod = value
-                    o.is_save()
-                    o.RedrawSchematic()
+                    mainForm.is_save()
+                    mainForm.RedrawSchematic()
                 End If
                 If ownerTree IsNot Nothing Then ownerTree._RaiseNeedsEndUndo(undoLock)
             End If

@@ -37,10 +37,10 @@ Partial Public Class element
                 ' ___main is late bound as Object. Any failure updating the editor or node text is
                 ' swallowed, and the value stays set.
                 Try
-                    Dim p As Object = ___main
-                    If p IsNot Nothing AndAlso TreeNodeType = EnumTreeNodeType.FC Then
-                        p.FinalCircuitEditor1.DescriptionShowLoadEndVolts = value
-                        Dim _scb = p.getTreeShowOptions
+                    Dim mainForm As Object = ___main
+                    If mainForm IsNot Nothing AndAlso TreeNodeType = EnumTreeNodeType.FC Then
+                        mainForm.FinalCircuitEditor1.DescriptionShowLoadEndVolts = value
+                        Dim _scb = mainForm.getTreeShowOptions
                         SetNodeText(Me, True, _scb, False)
                     End If
                 Catch ex As Exception
@@ -92,10 +92,10 @@ Partial Public Class element
                     End If
                 End If
                 Try
-                    Dim p As Object = ___main
-                    If p IsNot Nothing AndAlso TreeNodeType = EnumTreeNodeType.FC Then
-                        p.FinalCircuitEditor1.DescriptionShowDutyIb = value
-                        Dim _scb = p.getTreeShowOptions
+                    Dim mainForm As Object = ___main
+                    If mainForm IsNot Nothing AndAlso TreeNodeType = EnumTreeNodeType.FC Then
+                        mainForm.FinalCircuitEditor1.DescriptionShowDutyIb = value
+                        Dim _scb = mainForm.getTreeShowOptions
                         SetNodeText(Me, True, _scb, False)
                     End If
                 Catch ex As Exception
@@ -126,11 +126,11 @@ Partial Public Class element
                     End If
                 End If
                 Try
-                    Dim p As Object = ___main
-                    If p IsNot Nothing AndAlso TreeNodeType = EnumTreeNodeType.FC Then
-                        p.FinalCircuitEditor1.DescriptionShowDutyIb = value
+                    Dim mainForm As Object = ___main
+                    If mainForm IsNot Nothing AndAlso TreeNodeType = EnumTreeNodeType.FC Then
+                        mainForm.FinalCircuitEditor1.DescriptionShowDutyIb = value
 
-                        Dim _scb = p.getTreeShowOptions
+                        Dim _scb = mainForm.getTreeShowOptions
                         SetNodeText(Me, True, _scb, False)
                     End If
                 Catch ex As Exception
@@ -188,9 +188,9 @@ Partial Public Class element
             ' Begin and end undo calls must stay paired so that the setter's undo items form one
             ' group.
             If tv IsNot Nothing Then tv._RaiseNeedsBeginUndo("Cable Display Shceme", False, _count2)
-            Dim p As Object = ___main
+            Dim mainForm As Object = ___main
             ' When ___main is Nothing the value is not stored at all, only the undo bracket runs.
-            If p IsNot Nothing Then
+            If mainForm IsNot Nothing Then
                 ' The change is captured before assigning, because the inner setter updates the
                 ' field.
                 If _CableDisplayShceme <> value Then
@@ -200,29 +200,29 @@ Partial Public Class element
                 CableDisplayShceme = value
                 Try
                     If TypeOf Me Is db Then
-                        Dim loadDBeditor As Integer = p.DBCircuitEditor1.flag_load
+                        Dim loadDBeditor As Integer = mainForm.DBCircuitEditor1.flag_load
                         ' flag_load is zeroed while the combo index is set, then its previous
                         ' value is restored.
-                        p.DBCircuitEditor1.flag_load = 0
+                        mainForm.DBCircuitEditor1.flag_load = 0
                         ' The combo index is the enum's integer value, so the combo item order
                         ' must match the enum order.
-                        p.DBCircuitEditor1.ComboboxCableScheme.SelectedIndex = CableDisplayShceme
-                        p.DBCircuitEditor1.flag_load = loadDBeditor
+                        mainForm.DBCircuitEditor1.ComboboxCableScheme.SelectedIndex = CableDisplayShceme
+                        mainForm.DBCircuitEditor1.flag_load = loadDBeditor
                     Else
-                        Dim loadFCeditor As Integer = p.FinalCircuitEditor1.flag_load
-                        p.FinalCircuitEditor1.flag_load = 0
-                        p.FinalCircuitEditor1.ComboboxCableScheme.SelectedIndex = CableDisplayShceme
-                        p.FinalCircuitEditor1.flag_load = loadFCeditor
+                        Dim loadFCeditor As Integer = mainForm.FinalCircuitEditor1.flag_load
+                        mainForm.FinalCircuitEditor1.flag_load = 0
+                        mainForm.FinalCircuitEditor1.ComboboxCableScheme.SelectedIndex = CableDisplayShceme
+                        mainForm.FinalCircuitEditor1.flag_load = loadFCeditor
                     End If
                 Catch ex As Exception
 
                 End Try
-                p.RedrawSchematic()
+                mainForm.RedrawSchematic()
                 If changed Then
                     _set_node_text(Me, False)
                     ' Node text and the save state are only touched on a real change. The
                     ' schematic is redrawn regardless.
-                    p.is_save()
+                    mainForm.is_save()
                 End If
             End If
             If tv IsNot Nothing Then tv._RaiseNeedsEndUndo(_count2)

@@ -255,14 +255,14 @@ Partial Public Class element '							element
 				' Begin and end undo bracket the whole edit, so the change and its side effects
 				' undo as one step.
 				If TV IsNot Nothing Then TV._RaiseNeedsBeginUndo("Notes for schematic", False, flag_undo)
-				Dim main_form1 = ___main
+				Dim mainForm = ___main
 
 				' Without the main form, the value is not stored at all.
-				If main_form1 IsNot Nothing Then
+				If mainForm IsNot Nothing Then
 					Me.NotesForSchematic = Value
 					'am changed
-					main_form1.is_save()
-					main_form1.RedrawSchematic()
+					mainForm.is_save()
+					mainForm.RedrawSchematic()
 				End If
 				If TV IsNot Nothing Then TV._RaiseNeedsEndUndo(flag_undo)
 			End If
@@ -279,9 +279,9 @@ Partial Public Class element '							element
 				' The undo item must take the old value before it is overwritten.
 				_add_undo_item(New ProperyUndoAction(Me, "NotesForSchematic", _NotesForSchematic))
 				_NotesForSchematic = Value
-				Dim main_form1 = ___main
-				If Not main_form1 Is Nothing Then
-					Me.ApplyCalcs(CBool(main_form1.ToolStripButtonRefreshCalcs.Checked))
+				Dim mainForm = ___main
+				If Not mainForm Is Nothing Then
+					Me.ApplyCalcs(CBool(mainForm.ToolStripButtonRefreshCalcs.Checked))
 				End If
 			End If
 		End Set
@@ -310,39 +310,39 @@ Partial Public Class element '							element
 			Dim flag_undo As Integer
 			If TV IsNot Nothing Then TV._RaiseNeedsBeginUndo("Label edit", False, flag_undo)
 
-			Dim main_form1 = ___main
-			If Not main_form1 Is Nothing Then
+			Dim mainForm = ___main
+			If Not mainForm Is Nothing Then
 				' The change is decided before assignment, and only a real change renames the node
 				' and marks the project for saving.
 				If _Description <> Value Then m_change = True
 
 				Me.DescriptionNoPrefix = Value
 
-				Me.ApplyCalcs(CBool(main_form1.ToolStripButtonRefreshCalcs.Checked))
+				Me.ApplyCalcs(CBool(mainForm.ToolStripButtonRefreshCalcs.Checked))
 
 				If TypeOf Me Is db Then
-					Dim savedFlagLoad As Integer = main_form1.DBCircuitEditor1.flag_load
+					Dim savedFlagLoad As Integer = mainForm.DBCircuitEditor1.flag_load
 					' flag_load is cleared only while the box is filled, then set back to its
 					' earlier value.
-					main_form1.DBCircuitEditor1.flag_load = 0
-					main_form1.DBCircuitEditor1.TextBox1.Text = _Description
+					mainForm.DBCircuitEditor1.flag_load = 0
+					mainForm.DBCircuitEditor1.TextBox1.Text = _Description
 
-					main_form1.dbloads.TextBox.Text = Me.Description
-					main_form1.VoltageDropInfoPanel.TextBox.Text = Me.Description
-					main_form1.DBCircuitEditor1.flag_load = savedFlagLoad
+					mainForm.dbloads.TextBox.Text = Me.Description
+					mainForm.VoltageDropInfoPanel.TextBox.Text = Me.Description
+					mainForm.DBCircuitEditor1.flag_load = savedFlagLoad
 				Else
-					Dim savedFlagLoad As Integer = main_form1.FinalCircuitEditor1.flag_load
-					main_form1.FinalCircuitEditor1.flag_load = 0
-					main_form1.FinalCircuitEditor1.TextBox1.Text = _Description
-					main_form1.FinalCircuitEditor1.flag_load = savedFlagLoad
+					Dim savedFlagLoad As Integer = mainForm.FinalCircuitEditor1.flag_load
+					mainForm.FinalCircuitEditor1.flag_load = 0
+					mainForm.FinalCircuitEditor1.TextBox1.Text = _Description
+					mainForm.FinalCircuitEditor1.flag_load = savedFlagLoad
 
-					main_form1.VoltageDropInfoPanel.TextBox.Text = Me.Description
+					mainForm.VoltageDropInfoPanel.TextBox.Text = Me.Description
 				End If
-				main_form1.RedrawSchematic()
+				mainForm.RedrawSchematic()
 
 				If m_change Then
 					_set_node_text(Me, False)
-					main_form1.is_save()
+					mainForm.is_save()
 				End If
 			End If
 			If TV IsNot Nothing Then TV._RaiseNeedsEndUndo(flag_undo)
@@ -368,37 +368,37 @@ Partial Public Class element '							element
 			Dim flag_undo As Integer
 			If TV IsNot Nothing Then TV._RaiseNeedsBeginUndo("Label prefix edit", False, flag_undo)
 
-			Dim main_form1 = ___main
-			If Not main_form1 Is Nothing Then
+			Dim mainForm = ___main
+			If Not mainForm Is Nothing Then
 				If _PlanPrefix Is Nothing OrElse _PlanPrefix <> Value Then m_change = True
 				Me.PlanPrefix = Value
 
-				Me.ApplyCalcs(CBool(main_form1.ToolStripButtonRefreshCalcs.Checked))
+				Me.ApplyCalcs(CBool(mainForm.ToolStripButtonRefreshCalcs.Checked))
 
 				If TypeOf Me Is db Then
-					Dim savedFlagLoad As Integer = main_form1.DBCircuitEditor1.flag_load
-					main_form1.DBCircuitEditor1.flag_load = 0
-					main_form1.DBCircuitEditor1.TextBoxPrefix.Text = Me.PlanPrefix
+					Dim savedFlagLoad As Integer = mainForm.DBCircuitEditor1.flag_load
+					mainForm.DBCircuitEditor1.flag_load = 0
+					mainForm.DBCircuitEditor1.TextBoxPrefix.Text = Me.PlanPrefix
 
-					main_form1.dbloads.TextBox.Text = Me.Description
-					main_form1.VoltageDropInfoPanel.TextBox.Text = Me.Description
+					mainForm.dbloads.TextBox.Text = Me.Description
+					mainForm.VoltageDropInfoPanel.TextBox.Text = Me.Description
 
-					main_form1.DBCircuitEditor1.flag_load = savedFlagLoad
+					mainForm.DBCircuitEditor1.flag_load = savedFlagLoad
 				Else
-					Dim savedFlagLoad As Integer = main_form1.FinalCircuitEditor1.flag_load
-					main_form1.FinalCircuitEditor1.flag_load = 0
-					main_form1.FinalCircuitEditor1.TextBoxPrefix.Text = Me.PlanPrefix
+					Dim savedFlagLoad As Integer = mainForm.FinalCircuitEditor1.flag_load
+					mainForm.FinalCircuitEditor1.flag_load = 0
+					mainForm.FinalCircuitEditor1.TextBoxPrefix.Text = Me.PlanPrefix
 
-					main_form1.FinalCircuitEditor1.flag_load = savedFlagLoad
+					mainForm.FinalCircuitEditor1.flag_load = savedFlagLoad
 
-					main_form1.VoltageDropInfoPanel.TextBox.Text = Me.Description
+					mainForm.VoltageDropInfoPanel.TextBox.Text = Me.Description
 
 				End If
-				main_form1.RedrawSchematic()
+				mainForm.RedrawSchematic()
 
 				If m_change Then
 					_set_node_text(Me, False)
-					main_form1.is_save()
+					mainForm.is_save()
 				End If
 			End If
 
