@@ -920,16 +920,16 @@ Public Class Observations
         ' RefreshCounts runs after the loop only to refresh the summary texts placed in the
         ' Results row.
         RefreshCounts()
-        Dim row2 As ObservationsDataSet.ResultsRow = dataset.Results.NewRow()
-        row2.ID = "1"
-        row2.Results1 = Me.Result1
-        row2.Results2 = Me.Result2
-        row2.Rectified = Me.Rectified_txt
-        row2.C1 = Me.C1_txt
-        row2.C2 = Me.C2_txt
-        row2.C3 = Me.C3_txt
-        row2.FI = Me.FI_txt
-        dataset.Results.AddResultsRow(row2)
+        Dim summaryRow As ObservationsDataSet.ResultsRow = dataset.Results.NewRow()
+        summaryRow.ID = "1"
+        summaryRow.Results1 = Me.Result1
+        summaryRow.Results2 = Me.Result2
+        summaryRow.Rectified = Me.Rectified_txt
+        summaryRow.C1 = Me.C1_txt
+        summaryRow.C2 = Me.C2_txt
+        summaryRow.C3 = Me.C3_txt
+        summaryRow.FI = Me.FI_txt
+        dataset.Results.AddResultsRow(summaryRow)
         ' This needs certificate mode, since _certficate is read directly. Categories eicr_26
         ' and eicr_26_1 select ObservationsReport_26, and every other category uses
         ' ObservationsReport.
@@ -1040,29 +1040,29 @@ Public Class Observations
             End If
         Next
         RefreshCounts()
-        Dim row2 As ObservationsDataSet.ResultsRow = dataset.Results.NewRow()
-        row2.ID = "1"
-        row2.Results1 = Me.Result1
-        row2.Results2 = Me.Result2
-        row2.Rectified = Me.Rectified_txt_c1c2
-        row2.C1 = Me.C1_txt
-        row2.C2 = Me.C2_txt
-        row2.C3 = Me.C3_txt
-        row2.FI = Me.FI_txt
-        dataset.Results.AddResultsRow(row2)
+        Dim summaryRow As ObservationsDataSet.ResultsRow = dataset.Results.NewRow()
+        summaryRow.ID = "1"
+        summaryRow.Results1 = Me.Result1
+        summaryRow.Results2 = Me.Result2
+        summaryRow.Rectified = Me.Rectified_txt_c1c2
+        summaryRow.C1 = Me.C1_txt
+        summaryRow.C2 = Me.C2_txt
+        summaryRow.C3 = Me.C3_txt
+        summaryRow.FI = Me.FI_txt
+        dataset.Results.AddResultsRow(summaryRow)
 
         ' The second Results row carries the same totals as the first but the C3/FI rectified
         ' list.
-        Dim row3 As ObservationsDataSet.ResultsRow = dataset_c3fi.Results.NewRow()
-        row3.ID = "2"
-        row3.Results1 = Me.Result1
-        row3.Results2 = Me.Result2
-        row3.Rectified = Me.Rectified_txt_c3fi
-        row3.C1 = Me.C1_txt
-        row3.C2 = Me.C2_txt
-        row3.C3 = Me.C3_txt
-        row3.FI = Me.FI_txt
-        dataset_c3fi.Results.AddResultsRow(row3)
+        Dim c3fiSummaryRow As ObservationsDataSet.ResultsRow = dataset_c3fi.Results.NewRow()
+        c3fiSummaryRow.ID = "2"
+        c3fiSummaryRow.Results1 = Me.Result1
+        c3fiSummaryRow.Results2 = Me.Result2
+        c3fiSummaryRow.Rectified = Me.Rectified_txt_c3fi
+        c3fiSummaryRow.C1 = Me.C1_txt
+        c3fiSummaryRow.C2 = Me.C2_txt
+        c3fiSummaryRow.C3 = Me.C3_txt
+        c3fiSummaryRow.FI = Me.FI_txt
+        dataset_c3fi.Results.AddResultsRow(c3fiSummaryRow)
 
         If Me._certficate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.eicr_26 OrElse Me._certficate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.eicr_26_1 Then
             Dim rep_26 As New ObservationsReport_26()
@@ -1118,9 +1118,9 @@ Public Class Observations
         If GridView1.FocusedRowHandle >= 0 Then
             Dim obs As ElectricalOMCommon.DBObservation = GridView1.GetFocusedRow
             If obs IsNot Nothing Then
-                Dim main2 As Object = _main
-                If main2 IsNot Nothing AndAlso main2.Treeview1 IsNot Nothing Then
-                    Dim n As ElectricalOMCommon.Tree.TreeNode = main2.Treeview1.Selectednode
+                Dim mainForm As Object = _main
+                If mainForm IsNot Nothing AndAlso mainForm.Treeview1 IsNot Nothing Then
+                    Dim n As ElectricalOMCommon.Tree.TreeNode = mainForm.Treeview1.Selectednode
                     ' Only a distribution or final-circuit node selected in the main tree is
                     ' accepted. Removal also needs such a node, because the search below must
                     ' match it.
