@@ -626,11 +626,11 @@ Public Class ScheduleOfInspectionItemsCondition
                     newItems = CType(_reference, DBTest).InspectrionItems
                 End If
             End If
-            Dim resultBool1 = DialogResult.No
-            Dim resultBool2 = DialogResult.No
-            resultBool1 = MessageBox.Show("Keep general outcome ?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-            resultBool2 = MessageBox.Show("Keep excludes ?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-            If resultBool1 = DialogResult.Yes OrElse resultBool2 = DialogResult.Yes Then
+            Dim keepOutcomeAnswer = DialogResult.No
+            Dim keepExcludesAnswer = DialogResult.No
+            keepOutcomeAnswer = MessageBox.Show("Keep general outcome ?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            keepExcludesAnswer = MessageBox.Show("Keep excludes ?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            If keepOutcomeAnswer = DialogResult.Yes OrElse keepExcludesAnswer = DialogResult.Yes Then
                 If newItems IsNot Nothing AndAlso oldItems IsNot Nothing Then
                     For Each it In oldItems
 
@@ -640,12 +640,12 @@ Public Class ScheduleOfInspectionItemsCondition
                             ' not carried over. On a match, the description and comment are always
                             ' copied from the old item.
                             If Not it.IsCategoryItem AndAlso Not nit.IsCategoryItem AndAlso it.No = nit.No AndAlso Not it.DescriptionEditable AndAlso Not nit.DescriptionEditable Then
-                                If resultBool1 = DialogResult.Yes Then
+                                If keepOutcomeAnswer = DialogResult.Yes Then
                                     nit.Outcome = it.Outcome
                                 Else
                                     nit.Outcome = Nothing
                                 End If
-                                If resultBool2 = DialogResult.Yes Then
+                                If keepExcludesAnswer = DialogResult.Yes Then
                                     nit.Exclude = it.Exclude
                                 Else
                                     nit.Exclude = False
