@@ -45,26 +45,26 @@ Public Class TimeAmparesCurve
             ' The selectivity curve takes priority over MaxCurve, which matches
             ' getPolylineMaxCurveForSelectivity.
             If MaxCurveSelectivity IsNot Nothing Then
-                Dim verts1 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+                Dim maxVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
                 For Each points As CurvePoint In MaxCurveSelectivity
                     ' Parallel switches share the current, so each current is multiplied while the
                     ' time stays the same. Example: 3 switches move a 400 A point to 1200 A.
-                    verts1.Add(GetGpointFromCurvePoint(points.x * Switches, points.y))
+                    maxVerts.Add(GetGpointFromCurvePoint(points.x * Switches, points.y))
                 Next
-                PolylineMaxCurveParallelSwitched = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts1)
+                PolylineMaxCurveParallelSwitched = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, maxVerts)
             ElseIf MaxCurve IsNot Nothing Then
-                Dim verts1 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+                Dim maxVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
                 For Each points As CurvePoint In MaxCurve
-                    verts1.Add(GetGpointFromCurvePoint(points.x * Switches, points.y))
+                    maxVerts.Add(GetGpointFromCurvePoint(points.x * Switches, points.y))
                 Next
-                PolylineMaxCurveParallelSwitched = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts1)
+                PolylineMaxCurveParallelSwitched = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, maxVerts)
             End If
             If MinCurve IsNot Nothing Then
-                Dim verts2 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+                Dim minVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
                 For Each points As CurvePoint In MinCurve
-                    verts2.Add(GetGpointFromCurvePoint(points.x * Switches, points.y))
+                    minVerts.Add(GetGpointFromCurvePoint(points.x * Switches, points.y))
                 Next
-                PolylineMinCurveParallelSwitched = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts2)
+                PolylineMinCurveParallelSwitched = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, minVerts)
             End If
         End If
         fixedWithParallel = ParallelSwitches
@@ -724,20 +724,20 @@ Public Class TimeAmparesCurve
 
 
         '------------------------------------------
-        Dim verts1 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
-        Dim verts2 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+        Dim maxVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+        Dim motorVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
         For Each points As CurvePoint In MaxCurve
-            verts1.Add(GetGpointFromCurvePoint(points.x, points.y))
+            maxVerts.Add(GetGpointFromCurvePoint(points.x, points.y))
             ' Points above the inrush duration are left out of the motor polyline.
             If points.y <= TxInrushDuration Then
-                verts2.Add(GetGpointFromCurvePoint(points.x, points.y))
+                motorVerts.Add(GetGpointFromCurvePoint(points.x, points.y))
             End If
         Next
-        PolylineMaxCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts1)
+        PolylineMaxCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, maxVerts)
         PolylineMaxCurve.HighLight = True
         PolylineMaxCurve.PenColor.SystemColor = Color.Black
 
-        PolylineMotorCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts2)
+        PolylineMotorCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, motorVerts)
         '-------------
 
 
@@ -786,18 +786,18 @@ Public Class TimeAmparesCurve
 
 
         '------------------------------------------
-        Dim verts1 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
-        Dim verts2 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+        Dim maxVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+        Dim motorVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
         For Each points As CurvePoint In MaxCurve
             ' No point may sit left of the design current. CurvePoint is changed in place, so
             ' MaxCurve holds the clamped value too.
             If (points.x < motorDesignCurrent) Then
                 points.x = motorDesignCurrent
             End If
-            verts1.Add(GetGpointFromCurvePoint(points.x, points.y))
+            maxVerts.Add(GetGpointFromCurvePoint(points.x, points.y))
             ' PolylineMotorCurve keeps only the starting part, up to the starting duration.
             If points.y <= motorStartingDuration Then
-                verts2.Add(GetGpointFromCurvePoint(points.x, points.y))
+                motorVerts.Add(GetGpointFromCurvePoint(points.x, points.y))
             End If
         Next
 
@@ -805,17 +805,17 @@ Public Class TimeAmparesCurve
             ' Vertex indexes assume the six-point bulge curve built above. The bulge values turn
             ' the segments after vertices 2 and 3 into arcs, with MeanCurveWiggle (0.05) used for
             ' vertex 3.
-            verts1(2).Bulge = 0.1
-            verts1(3).Bulge = MeanCurveWiggle
+            maxVerts(2).Bulge = 0.1
+            maxVerts(3).Bulge = MeanCurveWiggle
         End If
-        PolylineMaxCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts1)
+        PolylineMaxCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, maxVerts)
         PolylineMaxCurve.HighLight = True
 
         PolylineMaxCurve.PenWidth = 0.2
 
         PolylineMaxCurve.PenColor.SystemColor = Color.Black
 
-        PolylineMotorCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts2)
+        PolylineMotorCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, motorVerts)
         '-------------
 
 
@@ -894,24 +894,24 @@ Public Class TimeAmparesCurve
         ' The polylines are rebuilt from the lists as they stand after addLtToTC. Unlike the
         ' constructor, this rebuild adds no Min-curve end vertices to the Max polyline.
         If tc.MaxCurveSelectivity IsNot Nothing AndAlso UseBreakingTime = False Then
-            Dim verts1 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+            Dim maxVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
             For Each points As CurvePoint In tc.MaxCurveSelectivity
-                verts1.Add(GetGpointFromCurvePoint(points.x, points.y))
+                maxVerts.Add(GetGpointFromCurvePoint(points.x, points.y))
             Next
-            tc.PolylineMaxCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts1)
+            tc.PolylineMaxCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, maxVerts)
         ElseIf tc.MaxCurve IsNot Nothing Then
-            Dim verts1 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+            Dim maxVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
             For Each points As CurvePoint In tc.MaxCurve
-                verts1.Add(GetGpointFromCurvePoint(points.x, points.y))
+                maxVerts.Add(GetGpointFromCurvePoint(points.x, points.y))
             Next
-            tc.PolylineMaxCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts1)
+            tc.PolylineMaxCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, maxVerts)
         End If
         If tc.MinCurve IsNot Nothing Then
-            Dim verts2 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+            Dim minVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
             For Each points As CurvePoint In tc.MinCurve
-                verts2.Add(GetGpointFromCurvePoint(points.x, points.y))
+                minVerts.Add(GetGpointFromCurvePoint(points.x, points.y))
             Next
-            tc.PolylineMinCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts2)
+            tc.PolylineMinCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, minVerts)
 
         End If
         Return tc
@@ -1057,10 +1057,10 @@ Public Class TimeAmparesCurve
 
         If Me.MaxCurve IsNot Nothing Then
             '------------------------------------------
-            Dim verts1 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+            Dim maxVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
 
             For Each points As CurvePoint In Me.MaxCurve
-                verts1.Add(GetGpointFromCurvePoint(points.x, points.y))
+                maxVerts.Add(GetGpointFromCurvePoint(points.x, points.y))
             Next
             ' Join the Max polyline to both ends of the Min curve so that the drawn outline closes
             ' the band. p1 is the Min end with the lower time and p2 the end with the higher time.
@@ -1077,23 +1077,23 @@ Public Class TimeAmparesCurve
                 ' case the low-time Min end goes after the last vertex and the high-time end goes
                 ' before the first.
                 If Me.MaxCurve(0).y > Me.MaxCurve(Me.MaxCurve.Count - 1).y Then
-                    verts1.Add(GetGpointFromCurvePoint(p1.x, p1.y))
-                    verts1.InsertAt(0, New MiviTro.Geometry.Vertex(GetGpointFromCurvePoint(p2.x, p2.y)))
+                    maxVerts.Add(GetGpointFromCurvePoint(p1.x, p1.y))
+                    maxVerts.InsertAt(0, New MiviTro.Geometry.Vertex(GetGpointFromCurvePoint(p2.x, p2.y)))
                 Else
-                    verts1.Add(GetGpointFromCurvePoint(p2.x, p2.y))
-                    verts1.InsertAt(0, New MiviTro.Geometry.Vertex(GetGpointFromCurvePoint(p1.x, p1.y)))
+                    maxVerts.Add(GetGpointFromCurvePoint(p2.x, p2.y))
+                    maxVerts.InsertAt(0, New MiviTro.Geometry.Vertex(GetGpointFromCurvePoint(p1.x, p1.y)))
 
                 End If
             End If
-            PolylineMaxCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts1)
+            PolylineMaxCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, maxVerts)
         End If
         If Me.MaxCurveSelectivity IsNot Nothing Then
             '------------------------------------------
-            Dim verts1 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+            Dim maxVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
             For Each points As CurvePoint In Me.MaxCurveSelectivity
-                verts1.Add(GetGpointFromCurvePoint(points.x, points.y))
+                maxVerts.Add(GetGpointFromCurvePoint(points.x, points.y))
             Next
-            PolylineMaxCurveSelectivity = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts1)
+            PolylineMaxCurveSelectivity = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, maxVerts)
         End If
 
         ' With ExcludeTolerance set, no Min curve is kept, so PolylineMinCurve is not built and
@@ -1104,13 +1104,13 @@ Public Class TimeAmparesCurve
 
         ' A Min polyline needs at least two points.
         If Me.MinCurve IsNot Nothing AndAlso Me.MinCurve.Count > 1 Then
-            Dim verts1 As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
+            Dim minVerts As MiviTro.Geometry.Vertexes = New MiviTro.Geometry.Vertexes()
 
             For Each points As CurvePoint In Me.MinCurve
-                verts1.Add(GetGpointFromCurvePoint(points.x, points.y))
+                minVerts.Add(GetGpointFromCurvePoint(points.x, points.y))
             Next
 
-            PolylineMinCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, verts1)
+            PolylineMinCurve = New MiviTro.Professional.vdFigures.vdPolyline(Nothing, minVerts)
         End If
     End Sub
     Public Sub New()
