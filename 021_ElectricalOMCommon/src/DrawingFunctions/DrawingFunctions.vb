@@ -89,32 +89,32 @@ Public Module DrawingFunctions
         If selection IsNot Nothing Then
             If selection.FindItem(f) Then
                 If (TypeOf (f) Is MiviTro.Professional.vdFigures.vdInsert) AndAlso CType(f, MiviTro.Professional.vdFigures.vdInsert).Block IsNot Nothing AndAlso CType(f, MiviTro.Professional.vdFigures.vdInsert).Block.Name.StartsWith("DXF_") Then
-                    Dim renderStyle0 As New MiviTro.Render.vdGdiPenStyle(Color.RoyalBlue, 100)
-                    renderStyle0.LineType = f.Document.LineTypes.FindName("SOLID").GetgrLineType
-                    renderStyle0.SetLwWidth(158, Nothing)
-                    renderStyle0.AlphaBlending = 50
+                    Dim highlightStyle As New MiviTro.Render.vdGdiPenStyle(Color.RoyalBlue, 100)
+                    highlightStyle.LineType = f.Document.LineTypes.FindName("SOLID").GetgrLineType
+                    highlightStyle.SetLwWidth(158, Nothing)
+                    highlightStyle.AlphaBlending = 50
                     ' Entity draw events are frozen while the highlight is drawn, so drawing again
                     ' for the highlight does not raise them. Push and Pop must stay paired.
                     f.Document.FreezeEntityDrawEvents.Push(True)
-                    render.LockPenStyle = renderStyle0
+                    render.LockPenStyle = highlightStyle
                     render.DrawSolidBoundBox(Nothing, f.BoundingBox)
                     ' The pen lock must be cleared, otherwise every later figure would draw with
                     ' the highlight pen.
                     render.LockPenStyle = Nothing
                     f.Document.FreezeEntityDrawEvents.Pop()
-                    renderStyle0 = Nothing
+                    highlightStyle = Nothing
 
 
                 Else
-                    Dim renderStyle0 As New MiviTro.Render.vdGdiPenStyle(Color.RoyalBlue, 100)
-                    renderStyle0.LineType = f.Document.LineTypes.FindName("SOLID").GetgrLineType
-                    renderStyle0.SetLwWidth(158, Nothing)
+                    Dim highlightStyle As New MiviTro.Render.vdGdiPenStyle(Color.RoyalBlue, 100)
+                    highlightStyle.LineType = f.Document.LineTypes.FindName("SOLID").GetgrLineType
+                    highlightStyle.SetLwWidth(158, Nothing)
                     f.Document.FreezeEntityDrawEvents.Push(True)
-                    render.LockPenStyle = renderStyle0
+                    render.LockPenStyle = highlightStyle
                     f.Draw(render)
                     render.LockPenStyle = Nothing
                     f.Document.FreezeEntityDrawEvents.Pop()
-                    renderStyle0 = Nothing
+                    highlightStyle = Nothing
                 End If
 
             End If
@@ -129,15 +129,15 @@ Public Module DrawingFunctions
             Return
         End If
         If Not (TypeOf (f) Is MiviTro.Professional.vdFigures.vdInsert) OrElse CType(f, MiviTro.Professional.vdFigures.vdInsert).Block Is Nothing OrElse Not CType(f, MiviTro.Professional.vdFigures.vdInsert).Block.Name.StartsWith("DXF_") Then
-            Dim renderStyle0 As New MiviTro.Render.vdGdiPenStyle(color, 100)
-            renderStyle0.LineType = f.Document.LineTypes.FindName("SOLID").GetgrLineType
-            renderStyle0.SetLwWidth(120, Nothing)
+            Dim highlightStyle As New MiviTro.Render.vdGdiPenStyle(color, 100)
+            highlightStyle.LineType = f.Document.LineTypes.FindName("SOLID").GetgrLineType
+            highlightStyle.SetLwWidth(120, Nothing)
             f.Document.FreezeEntityDrawEvents.Push(True)
-            render.LockPenStyle = renderStyle0
+            render.LockPenStyle = highlightStyle
             f.Draw(render)
             render.LockPenStyle = Nothing
             f.Document.FreezeEntityDrawEvents.Pop()
-            renderStyle0 = Nothing
+            highlightStyle = Nothing
         End If
     End Sub
     ''' <summary>
