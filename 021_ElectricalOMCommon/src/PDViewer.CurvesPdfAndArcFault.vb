@@ -309,8 +309,8 @@ Partial Public Class PDViewer
         vdLayout.ZoomExtents()
 
 
-        Dim vdPrint0 As New vdPrint(vdLayout.Printer)
-        vdPrint0.PrinterName = toolPdf
+        Dim pdfPrint As New vdPrint(vdLayout.Printer)
+        pdfPrint.PrinterName = toolPdf
 
         ' This frame covers the whole scaled page. PrintExtents then prints the full page area,
         ' not just the text, so scale-to-fit shrinks the text by about the same scale factor.
@@ -323,18 +323,18 @@ Partial Public Class PDViewer
         ' 210 mm gives 827. The physical page stays unscaled. Only the drawing grows with scale.
         paper_height = CSng(paper_height * mm_per_inch)
         paper_width = CSng(paper_width * mm_per_inch)
-        vdPrint0.paperSize = New Rectangle(0, 0, CInt(paper_width), CInt(paper_height))
+        pdfPrint.paperSize = New Rectangle(0, 0, CInt(paper_width), CInt(paper_height))
         ' Each margin is 1/40 of the page side: about 29 left and right, and 21 top and bottom.
-        vdPrint0.margins.Left = CInt(paper_width / 40)
-        vdPrint0.margins.Top = CInt(paper_height / 40)
-        vdPrint0.margins.Right = CInt(paper_width / 40)
-        vdPrint0.margins.Bottom = CInt(paper_height / 40)
-        vdPrint0.PrintExtents()
-        vdPrint0.PrintScaleToFit()
-        vdPrint0.CenterDrawingToPaper()
-        vdPrint0.Update()
-        vdPrint0.PrintOut()
-        vdPrint0.Dispose()
+        pdfPrint.margins.Left = CInt(paper_width / 40)
+        pdfPrint.margins.Top = CInt(paper_height / 40)
+        pdfPrint.margins.Right = CInt(paper_width / 40)
+        pdfPrint.margins.Bottom = CInt(paper_height / 40)
+        pdfPrint.PrintExtents()
+        pdfPrint.PrintScaleToFit()
+        pdfPrint.CenterDrawingToPaper()
+        pdfPrint.Update()
+        pdfPrint.PrintOut()
+        pdfPrint.Dispose()
         dvcDetails.Dispose()
 
 
@@ -344,8 +344,8 @@ Partial Public Class PDViewer
     Public Function getCurvePdf() As String
 
         Dim toolPdf As String = ElectricalOMCommon.Directories.Dir.Reporting.ToString + Functions.getGUID(False) + ".pdf"
-        Dim vdPrint0 As New vdPrint(CurveViewer1.ActiveDoc.ActiveLayOut.Printer)
-        vdPrint0.PrinterName = toolPdf
+        Dim pdfPrint As New vdPrint(CurveViewer1.ActiveDoc.ActiveLayOut.Printer)
+        pdfPrint.PrinterName = toolPdf
 
         Const mm_per_inch As Double = 3.93701
         Dim paper_height As Single = 210 ' mm
@@ -367,44 +367,44 @@ Partial Public Class PDViewer
             ' The frame page size goes through the same factor, so it is taken in mm.
             paper_width = ss.Width * mm_per_inch
             paper_height = ss.Height * mm_per_inch
-            vdPrint0.paperSize = New Rectangle(0, 0, CInt(paper_width), CInt(paper_height))
-            vdPrint0.margins.Left = 0
-            vdPrint0.margins.Top = 0
-            vdPrint0.margins.Right = 0
-            vdPrint0.margins.Bottom = 0
+            pdfPrint.paperSize = New Rectangle(0, 0, CInt(paper_width), CInt(paper_height))
+            pdfPrint.margins.Left = 0
+            pdfPrint.margins.Top = 0
+            pdfPrint.margins.Right = 0
+            pdfPrint.margins.Bottom = 0
 
-            vdPrint0.PrintWindow = PrintBoxStudyFrame
-            vdPrint0.PrintScaleToFit()
-            vdPrint0.CenterDrawingToPaper()
-            vdPrint0.Update()
-            vdPrint0.PrintOut()
-            vdPrint0.Dispose()
+            pdfPrint.PrintWindow = PrintBoxStudyFrame
+            pdfPrint.PrintScaleToFit()
+            pdfPrint.CenterDrawingToPaper()
+            pdfPrint.Update()
+            pdfPrint.PrintOut()
+            pdfPrint.Dispose()
 
             Return toolPdf
         Else
-            vdPrint0.paperSize = New Rectangle(0, 0, CInt(paper_width), CInt(paper_height))
-            vdPrint0.margins.Left = CInt(paper_width / 40)
-            vdPrint0.margins.Top = CInt(paper_height / 40)
-            vdPrint0.margins.Right = CInt(paper_width / 40)
-            vdPrint0.margins.Bottom = CInt(paper_height / 40)
-            vdPrint0.PrintExtents()
+            pdfPrint.paperSize = New Rectangle(0, 0, CInt(paper_width), CInt(paper_height))
+            pdfPrint.margins.Left = CInt(paper_width / 40)
+            pdfPrint.margins.Top = CInt(paper_height / 40)
+            pdfPrint.margins.Right = CInt(paper_width / 40)
+            pdfPrint.margins.Bottom = CInt(paper_height / 40)
+            pdfPrint.PrintExtents()
 
             ' Join the overlay box with the drawing extents so the overlay is not clipped off the
             ' page.
             PrintBoxOverlay = CurveViewer1.OverlayBox
             If PrintBoxOverlay IsNot Nothing Then
                 ' ensure the overlay check box self is inside page
-                Dim bboxW As Box = New Box(vdPrint0.PrintWindow)
+                Dim bboxW As Box = New Box(pdfPrint.PrintWindow)
                 bboxW.AddBox(PrintBoxOverlay)
-                vdPrint0.PrintWindow = bboxW
+                pdfPrint.PrintWindow = bboxW
 
             End If
 
-            vdPrint0.PrintScaleToFit()
-            vdPrint0.CenterDrawingToPaper()
-            vdPrint0.Update()
-            vdPrint0.PrintOut()
-            vdPrint0.Dispose()
+            pdfPrint.PrintScaleToFit()
+            pdfPrint.CenterDrawingToPaper()
+            pdfPrint.Update()
+            pdfPrint.PrintOut()
+            pdfPrint.Dispose()
             If Not areaboxPaper Is Nothing Then CurveViewer1.ActiveDoc.Model.Entities.RemoveItem(areaboxPaper)
 
             Return toolPdf
