@@ -243,7 +243,7 @@ Partial Public Class PDEditor
         End If
 
         Dim x As XElement = n.Tag
-        Dim y = x.ElementsBeforeSelf
+        Dim siblings = x.ElementsBeforeSelf
         Dim nm = n.Name
         n.Remove()
         If Not p Is Nothing Then
@@ -251,13 +251,13 @@ Partial Public Class PDEditor
         Else
             TreeView1.Nodes.Insert(i - 1, n)
         End If
-        ' ElementsBeforeSelf is in document order, so y.Last is the nearest preceding sibling
+        ' ElementsBeforeSelf is in document order, so siblings.Last is the nearest preceding sibling
         ' element. The copy goes in front of it, and the tag moves to the copy.
-        For Each y1 In y
-            If y1 Is y.Last Then
-                Dim x1 = New XElement(x)
-                n.Tag = x1
-                y1.AddBeforeSelf(x1)
+        For Each sibling In siblings
+            If sibling Is siblings.Last Then
+                Dim elementCopy = New XElement(x)
+                n.Tag = elementCopy
+                sibling.AddBeforeSelf(elementCopy)
                 Exit For
             End If
         Next
@@ -274,9 +274,9 @@ Partial Public Class PDEditor
         If Not nm Is Nothing AndAlso nm <> "" Then
             ' Reselection relies on node Name being the full path set at creation. If names
             ' repeat, the first match is chosen.
-            Dim my = TreeView1.Nodes.Find(nm, True)
-            If my.Length > 0 Then
-                TreeView1.SelectedNode = my(0)
+            Dim foundNodes = TreeView1.Nodes.Find(nm, True)
+            If foundNodes.Length > 0 Then
+                TreeView1.SelectedNode = foundNodes(0)
                 TreeView1.SelectedNode.EnsureVisible()
             End If
         End If
@@ -304,7 +304,7 @@ Partial Public Class PDEditor
         If Not mb Then Return
 
         Dim x As XElement = n.Tag
-        Dim y = x.ElementsAfterSelf
+        Dim siblings = x.ElementsAfterSelf
         Dim nm = n.Name
         n.Remove()
         If Not p Is Nothing Then
@@ -314,10 +314,10 @@ Partial Public Class PDEditor
         End If
         ' Only the first following sibling is used. Exit For stops the loop before it continues
         ' over the sequence just changed by AddAfterSelf.
-        For Each y1 In y
-            Dim x1 = New XElement(x)
-            n.Tag = x1
-            y1.AddAfterSelf(x1)
+        For Each sibling In siblings
+            Dim elementCopy = New XElement(x)
+            n.Tag = elementCopy
+            sibling.AddAfterSelf(elementCopy)
             Exit For
         Next
         x.Remove()
@@ -327,9 +327,9 @@ Partial Public Class PDEditor
         LoadDevs(Devs)
         TreeView1.EndUpdate()
         If Not nm Is Nothing AndAlso nm <> "" Then
-            Dim my = TreeView1.Nodes.Find(nm, True)
-            If my.Length > 0 Then
-                TreeView1.SelectedNode = my(0)
+            Dim foundNodes = TreeView1.Nodes.Find(nm, True)
+            If foundNodes.Length > 0 Then
+                TreeView1.SelectedNode = foundNodes(0)
                 TreeView1.SelectedNode.EnsureVisible()
             End If
         End If
