@@ -404,8 +404,8 @@ Partial Public Class PDEditor
 
 
         ' Every child of ST becomes a row, and each one must carry L, V, Tmin and Tmax.
-        For Each x2 In x.Element("Settings").Element("STs").Element("ST").Elements
-            DataGridViewST.Rows.Add(New Object() {x2.Attribute("L").Value, x2.Attribute("V").Value, x2.Attribute("Tmin").Value, x2.Attribute("Tmax").Value})
+        For Each pointElement In x.Element("Settings").Element("STs").Element("ST").Elements
+            DataGridViewST.Rows.Add(New Object() {pointElement.Attribute("L").Value, pointElement.Attribute("V").Value, pointElement.Attribute("Tmin").Value, pointElement.Attribute("Tmax").Value})
         Next
 
     End Sub
@@ -422,8 +422,8 @@ Partial Public Class PDEditor
         ' leaves it unchecked.
         CheckBox1.Checked = x.Element("Settings").Element("SCs").Element("SC").Attribute("Fixed") IsNot Nothing AndAlso x.Element("Settings").Element("SCs").Element("SC").Attribute("Fixed").Value = "1"
 
-        For Each x2 In x.Element("Settings").Element("SCs").Element("SC").Elements
-            DataGridViewSC.Rows.Add(New Object() {x2.Attribute("L").Value, x2.Attribute("V").Value, x2.Attribute("Tmin").Value, x2.Attribute("Tmax").Value})
+        For Each pointElement In x.Element("Settings").Element("SCs").Element("SC").Elements
+            DataGridViewSC.Rows.Add(New Object() {pointElement.Attribute("L").Value, pointElement.Attribute("V").Value, pointElement.Attribute("Tmin").Value, pointElement.Attribute("Tmax").Value})
         Next
 
     End Sub
