@@ -107,12 +107,12 @@ Partial Public Class DeviceIn
         If min AndAlso GlobalData.ExcludeTolerance Then
             Return Nothing
         End If
-        For Each set1 In settings
-            If set1.Selected IsNot Nothing Then
-                If TypeOf set1.Selected Is DeviceSettingRelay Then
+        For Each settingContainer In settings
+            If settingContainer.Selected IsNot Nothing Then
+                If TypeOf settingContainer.Selected Is DeviceSettingRelay Then
                     'this is a relay
-                    If set1.relayCT Then
-                        Dim relaySet As DeviceSettingRelay = set1.Selected
+                    If settingContainer.relayCT Then
+                        Dim relaySet As DeviceSettingRelay = settingContainer.Selected
                         If relaySet.EFSetting <> Earth Then
                             Continue For
                         End If
@@ -128,8 +128,8 @@ Partial Public Class DeviceIn
                         If Not Earth Then Exit For
                         Continue For
                     Else
-                        If Earth AndAlso set1.relay_curve_no = 1 Then
-                            Dim relaySet As DeviceSettingRelay = set1.Selected
+                        If Earth AndAlso settingContainer.relay_curve_no = 1 Then
+                            Dim relaySet As DeviceSettingRelay = settingContainer.Selected
                             ' A stage-1 earth setting with no curve means no earth curve is
                             ' produced.
                             If relaySet.EFSetting AndAlso relaySet.relayCurve = DeviceFamely.EnumRelayType.None Then
@@ -152,15 +152,15 @@ Partial Public Class DeviceIn
         Dim RelayCurves = New List(Of DeviceFamely.EnumRelayType)
         Dim relaySetCount = 0
         Dim isRelayOrInstantMode As Boolean = False
-        For Each set1 In settings
-            If set1.Selected IsNot Nothing Then
-                If TypeOf set1.Selected Is DeviceSettingRelay Then
-                    If Not set1.relayCT Then
+        For Each settingContainer In settings
+            If settingContainer.Selected IsNot Nothing Then
+                If TypeOf settingContainer.Selected Is DeviceSettingRelay Then
+                    If Not settingContainer.relayCT Then
                         ' Collects only non-CT stages that have a curve and a matching earth flag,
                         ' in settings order. The three lists stay index-aligned, and k-1 indexes
                         ' them below.
-                        If CType(set1.Selected, DeviceSettingRelay).relayCurve <> DeviceFamely.EnumRelayType.None AndAlso Earth = CType(set1.Selected, DeviceSettingRelay).EFSetting Then
-                            Dim relaySet As DeviceSettingRelay = set1.Selected
+                        If CType(settingContainer.Selected, DeviceSettingRelay).relayCurve <> DeviceFamely.EnumRelayType.None AndAlso Earth = CType(settingContainer.Selected, DeviceSettingRelay).EFSetting Then
+                            Dim relaySet As DeviceSettingRelay = settingContainer.Selected
                             Dim rct As Integer = relaySet.relayCurve
                             If relaySetCount = 0 Then
                                 isRelayOrInstantMode = relaySet.relayCurve = DeviceFamely.EnumRelayType.DT OrElse relaySet.relayCurve = DeviceFamely.EnumRelayType.INST 'in case of digital relays
