@@ -414,16 +414,16 @@ Partial Public Class element
         Get
             Dim res As Double
             If type = 3 Then
-                Dim l1 = Math.Abs(VD_L1_TOTAL_REPORT)
-                Dim l2 = Math.Abs(VD_L2_TOTAL_REPORT)
-                Dim l3 = Math.Abs(VD_L3_TOTAL_REPORT)
+                Dim absL1 = Math.Abs(VD_L1_TOTAL_REPORT)
+                Dim absL2 = Math.Abs(VD_L2_TOTAL_REPORT)
+                Dim absL3 = Math.Abs(VD_L3_TOTAL_REPORT)
                 ' The phase with the largest drop magnitude is chosen, but its signed value is
                 ' shown. Ties go to L1, then L2.
-                If l1 >= l2 AndAlso l1 >= l3 Then
+                If absL1 >= absL2 AndAlso absL1 >= absL3 Then
                     res = myRound(VD_L1_TOTAL_REPORT, 2)
-                ElseIf l2 >= l1 AndAlso l2 >= l3 Then
+                ElseIf absL2 >= absL1 AndAlso absL2 >= absL3 Then
                     res = myRound(VD_L2_TOTAL_REPORT, 2)
-                ElseIf l3 >= l1 AndAlso l3 >= l2 Then
+                ElseIf absL3 >= absL1 AndAlso absL3 >= absL2 Then
                     res = myRound(VD_L3_TOTAL_REPORT, 2)
                 Else
                     res = Math.Max(VD_L1_TOTAL_REPORT, Math.Max(VD_L2_TOTAL_REPORT, VD_L3_TOTAL_REPORT))
