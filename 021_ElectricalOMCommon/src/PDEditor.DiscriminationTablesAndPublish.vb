@@ -406,12 +406,12 @@ Partial Public Class PDEditor
             If Clipboard.GetData(DataFormats.StringFormat) IsNot Nothing Then
                 ' A clipboard text that is not valid XML throws here and is reported by the Catch
                 ' below.
-                Dim e1 = XElement.Parse(Clipboard.GetData(DataFormats.StringFormat))
+                Dim pastedXml = XElement.Parse(Clipboard.GetData(DataFormats.StringFormat))
                 ' A paste is accepted only one level below the target: device types under a
                 ' manufacturer, families under a device type, devices under a family.
                 If TypeOf _x Is ManufactureXBinder Then
-                    If e1.Name.LocalName = "DeviceType" Then
-                        Dim d = New DeviceTypeXBinder(e1)
+                    If pastedXml.Name.LocalName = "DeviceType" Then
+                        Dim d = New DeviceTypeXBinder(pastedXml)
                         ' Unless CopyGUID is checked, every pasted node gets a fresh Id. Keeping
                         ' the Ids gives two nodes that publish to the same file name, and the
                         ' later one overwrites the earlier.
@@ -428,7 +428,7 @@ Partial Public Class PDEditor
                                 End If
                             Next
                         Next
-                        CType(_x, ManufactureXBinder).x.Add(e1)
+                        CType(_x, ManufactureXBinder).x.Add(pastedXml)
                         TreeView1.BeginUpdate()
                         ' The whole tree is rebuilt from both documents, then the pasted node is
                         ' looked up by its Id key and selected.
@@ -447,8 +447,8 @@ Partial Public Class PDEditor
                         MessageBox.Show("Only Device Types")
                     End If
                 ElseIf TypeOf _x Is DeviceTypeXBinder Then
-                    If e1.Name.LocalName = "DeviceFamely" Then
-                        Dim d = New DeviceFamelyXBinder(e1)
+                    If pastedXml.Name.LocalName = "DeviceFamely" Then
+                        Dim d = New DeviceFamelyXBinder(pastedXml)
                         If Not ToolStripButtonCopyGUID.Checked Then
                             d.Id = Functions.getGUID(False)
                         End If
@@ -457,7 +457,7 @@ Partial Public Class PDEditor
                                 d1.Id = Functions.getGUID(False)
                             End If
                         Next
-                        CType(_x, DeviceTypeXBinder).x.Add(e1)
+                        CType(_x, DeviceTypeXBinder).x.Add(pastedXml)
                         TreeView1.BeginUpdate()
                         TreeView1.Nodes.Clear()
                         LoadDevs(genDevs)
@@ -474,14 +474,14 @@ Partial Public Class PDEditor
                         MessageBox.Show("Only Device Famely")
                     End If
                 ElseIf TypeOf _x Is DeviceFamelyXBinder Then
-                    If e1.Name.LocalName = "DeviceIn" Then
-                        Dim d = New DeviceInXBinder(e1)
+                    If pastedXml.Name.LocalName = "DeviceIn" Then
+                        Dim d = New DeviceInXBinder(pastedXml)
                         If Not ToolStripButtonCopyGUID.Checked Then
                             d.Id = Functions.getGUID(False)
                         End If
                         ' Only this branch adds a copy of the parsed element. The other branches
-                        ' add e1 itself.
-                        CType(_x, DeviceFamelyXBinder).x.Add(New XElement(e1))
+                        ' add pastedXml itself.
+                        CType(_x, DeviceFamelyXBinder).x.Add(New XElement(pastedXml))
                         TreeView1.BeginUpdate()
                         TreeView1.Nodes.Clear()
                         LoadDevs(genDevs)
