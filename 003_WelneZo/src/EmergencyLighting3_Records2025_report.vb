@@ -211,21 +211,21 @@ Public NotInheritable Class EmergencyLighting3_Records2025_report
 		For r = 0 To cells.GetLength(0) - 1
 			Dim row = New XRTableRow() With {.HeightF = _row_height}
 			For c = 0 To cells.GetLength(1) - 1
-				Dim h = header AndAlso r = 0
+				Dim isHeader = header AndAlso r = 0
 				' Label styling never applies to a header row. labelColumns and shares need an
 				' entry for every column.
-				Dim label = Not h AndAlso labelColumns IsNot Nothing AndAlso labelColumns(c)
+				Dim isLabel = Not isHeader AndAlso labelColumns IsNot Nothing AndAlso labelColumns(c)
 				row.Cells.Add(New XRTableCell() With {
 					.Text = If(cells(r, c), ""),
 					.Weight = shares(c),
 					.WordWrap = True,
 					.CanGrow = True,
 					.Multiline = True,
-					.Font = If(h, _bold, If(label, _text, _data)),
-					.BackColor = If(h, _header_gray, If(label, _panel, Color.White)),
+					.Font = If(isHeader, _bold, If(isLabel, _text, _data)),
+					.BackColor = If(isHeader, _header_gray, If(isLabel, _panel, Color.White)),
 					.Borders = BorderSide.All,
 					.BorderColor = Color.Black,
-					.TextAlignment = If(h, TextAlignment.MiddleCenter, TextAlignment.MiddleLeft),
+					.TextAlignment = If(isHeader, TextAlignment.MiddleCenter, TextAlignment.MiddleLeft),
 					.Padding = New PaddingInfo(4.0F, 4.0F, 2.0F, 2.0F, 96.0F)
 				})
 			Next c
