@@ -159,20 +159,20 @@ Partial Public Class CurveViewer
     ''' <param name="origin">Overcurrent (standard) or RCD, in case the item uses both.</param>
     Public Sub HilightDevice(ByVal item As Object, Optional ByVal origin As CurveInstance.EnumDeviceInOrigin = CurveInstance.EnumDeviceInOrigin.Overcurrent)
         If item IsNot Nothing Then
-            For Each ds As curveInstance In Me.CurveInstances
-                If ds.Element Is item Then
+            For Each shownCurve As curveInstance In Me.CurveInstances
+                If shownCurve.Element Is item Then
                     ' For Overcurrent, the first instance of the element matches whatever its own
                     ' origin is. Other origins must match DeviceInOrigin exactly. With no match,
                     ' nothing changes.
                     If origin = CurveInstance.EnumDeviceInOrigin.Overcurrent Then
-                        Me._higlightDeviceLegend = ds.LegendShape
-                        Me.ActiveDevice = ds
+                        Me._higlightDeviceLegend = shownCurve.LegendShape
+                        Me.ActiveDevice = shownCurve
                         Me.ActiveDoc.Redraw(True)
                         Exit Sub
                     Else
-                        If ds.DeviceInOrigin = origin Then
-                            Me._higlightDeviceLegend = ds.LegendShape
-                            Me.ActiveDevice = ds
+                        If shownCurve.DeviceInOrigin = origin Then
+                            Me._higlightDeviceLegend = shownCurve.LegendShape
+                            Me.ActiveDevice = shownCurve
                             Me.ActiveDoc.Redraw(True)
                             Exit Sub
                         Else
@@ -195,12 +195,12 @@ Partial Public Class CurveViewer
         If ActiveCurveType = CurveInstance.EnumCurveTypes.TimeAmps Then
             _PDViewer.ToolStripButtonSettingGripsVisible_Click(Nothing, Nothing)
         Else
-            For Each ds As curveInstance In Me.CurveInstances
-                If ds.DeviceSettings IsNot Nothing AndAlso ds.DeviceSettings.Count > 0 AndAlso ds.dic_setting IsNot Nothing Then
-                    For Each ds1 As DeviceIn.DeviceSettingContainer In ds.DeviceSettings
-                        For Each s As DeviceIn.DeviceSetting In ds1.Settings
-                            If ds.dic_setting.ContainsKey(s) Then
-                                Dim rect As vdRect = ds.dic_setting(s)
+            For Each shownCurve As curveInstance In Me.CurveInstances
+                If shownCurve.DeviceSettings IsNot Nothing AndAlso shownCurve.DeviceSettings.Count > 0 AndAlso shownCurve.dic_setting IsNot Nothing Then
+                    For Each settingContainer As DeviceIn.DeviceSettingContainer In shownCurve.DeviceSettings
+                        For Each s As DeviceIn.DeviceSetting In settingContainer.Settings
+                            If shownCurve.dic_setting.ContainsKey(s) Then
+                                Dim rect As vdRect = shownCurve.dic_setting(s)
                                 rect.visibility = vdFigure.VisibilityEnum.Invisible
                                 rect.Update()
                             End If
@@ -211,19 +211,19 @@ Partial Public Class CurveViewer
         End If
 
         trace_flag = False
-        For Each ds As curveInstance In Me.CurveInstances
-            If ds.DeviceIn.CurrentLimitingPoints.Count > 0 And ct = CurveInstance.EnumCurveTypes.CurrentLimiting Then
+        For Each shownCurve As curveInstance In Me.CurveInstances
+            If shownCurve.DeviceIn.CurrentLimitingPoints.Count > 0 And ct = CurveInstance.EnumCurveTypes.CurrentLimiting Then
                 trace_flag = True
             End If
-            If ds.DeviceIn.LetThroughPoints.Count > 0 And ct = CurveInstance.EnumCurveTypes.Letthrough Then
+            If shownCurve.DeviceIn.LetThroughPoints.Count > 0 And ct = CurveInstance.EnumCurveTypes.Letthrough Then
                 trace_flag = True
             End If
-            If ds.DeviceIn.RCD_Adjustable OrElse ds.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay OrElse (ds.DeviceIn.CurveMaxPoints.Count > 0 OrElse ds.DeviceIn.CurveRCDMaxPoints.Count > 0 OrElse (ds.DeviceIn.Settings IsNot Nothing AndAlso ds.DeviceIn.Settings.Count > 0)) AndAlso ct = CurveInstance.EnumCurveTypes.TimeAmps Then
+            If shownCurve.DeviceIn.RCD_Adjustable OrElse shownCurve.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay OrElse (shownCurve.DeviceIn.CurveMaxPoints.Count > 0 OrElse shownCurve.DeviceIn.CurveRCDMaxPoints.Count > 0 OrElse (shownCurve.DeviceIn.Settings IsNot Nothing AndAlso shownCurve.DeviceIn.Settings.Count > 0)) AndAlso ct = CurveInstance.EnumCurveTypes.TimeAmps Then
                 trace_flag = True
             End If
 
             ' Every instance gets the new type, whether or not it has points for it.
-            ds.SetActiveCurves(ct)
+            shownCurve.SetActiveCurves(ct)
 
         Next
 
