@@ -91,8 +91,8 @@ Public Class PDSetting
         End If
         ' With a single label there is nothing to choose, so the slider is hidden.
         If DeviceSetting.SettingLabels.Count = 1 Then TrackBarValues.Visible = False
-        For Each ds1 As DeviceIn.DeviceSetting In ds.Settings
-            ComboBoxSettingCategory.Items.Add(ds1.Setting)
+        For Each categorySetting As DeviceIn.DeviceSetting In ds.Settings
+            ComboBoxSettingCategory.Items.Add(categorySetting.Setting)
         Next
 
         ' This local is not the isInit field. It turns False when a tuned Ir override is active,
@@ -144,7 +144,7 @@ Public Class PDSetting
             HasOverwriteIr = False
             CheckBoxI2t.Text = "I² t"
             NumericUpDownOverwriteIr.Visible = False
-            If CDbl(DeviceSetting.I2T) = -1 OrElse DeviceSetting.I2tAlways OrElse ds.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay Then
+            If DeviceSetting.I2T = -1 OrElse DeviceSetting.I2tAlways OrElse ds.DeviceIn.DeviceFamelyType = DeviceType.EnumDeviceInType.Relay Then
                 CheckBoxI2t.Visible = False
             Else
                 CheckBoxI2t.Checked = DeviceSetting.I2tEnabled
