@@ -444,7 +444,7 @@ Partial Public Class GEMCMasterEditor
 
         ' MeterTime is encoded here. TableRows is inserted as it is because GenerateTableRows
         ' already encodes each data cell.
-        htmlContent = htmlContent.Replace("{MeterTime}", WebUtility.HtmlEncode(CStr(_master.MeterTime)))
+        htmlContent = htmlContent.Replace("{MeterTime}", WebUtility.HtmlEncode(_master.MeterTime))
         htmlContent = htmlContent.Replace("{TableRows}", tableRows)
 
         ' Display the HTML content in the WebView2 control
