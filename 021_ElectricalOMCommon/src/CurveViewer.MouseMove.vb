@@ -199,14 +199,14 @@ Partial Public Class CurveViewer
                         ' set and the ID is not empty. Elements qualify only with origin NA, and
                         ' boards only as Incomer.
                         If el.PDIDUse AndAlso (Not el.PDID Is Nothing) AndAlso el.PDID.Length > 0 Then
-                            nMax = CType(el.PDID, String) & ": "
+                            nMax = el.PDID & ": "
                         End If
 
                     ElseIf TypeOf curveInstance.Element Is db AndAlso
                     curveInstance.DeviceInOrigin = CurveInstance.EnumDeviceInOrigin.Incomer Then
                         Dim el As db = CType(curveInstance.Element, db)
                         If el.PDInIDUse AndAlso (Not el.PDInID Is Nothing) AndAlso el.PDInID.Length > 0 Then
-                            nMax = CType(el.PDInID, String) & ": "
+                            nMax = el.PDInID & ": "
                         End If
 
                     End If
@@ -215,14 +215,14 @@ Partial Public Class CurveViewer
                 nextInstance.DeviceInOrigin = CurveInstance.EnumDeviceInOrigin.NA Then
                         Dim el As element = CType(nextInstance.Element, element)
                         If el.PDIDUse AndAlso (Not el.PDID Is Nothing) AndAlso el.PDID.Length > 0 Then
-                            nMin = CType(el.PDID, String) & ": "
+                            nMin = el.PDID & ": "
                         End If
 
                     ElseIf TypeOf nextInstance.Element Is db AndAlso
                 nextInstance.DeviceInOrigin = CurveInstance.EnumDeviceInOrigin.Incomer Then
                         Dim el As db = CType(nextInstance.Element, db)
                         If el.PDInIDUse AndAlso (Not el.PDInID Is Nothing) AndAlso el.PDInID.Length > 0 Then
-                            nMin = CType(el.PDInID, String) & ": "
+                            nMin = el.PDInID & ": "
                         End If
                     End If
 
