@@ -482,7 +482,7 @@ Partial Public Class CurveViewer
 				' on the time–current view and only when the grips button is checked, or when
 				' there is no PDViewer.
 				If OffGrips.Remove(s) Then
-					Dim _s2HideEmpty = CType(CurveViewer.ActiveCurveType, EnumCurveTypes) = EnumCurveTypes.TimeAmps AndAlso
+					Dim _s2HideEmpty = CurveViewer.ActiveCurveType = EnumCurveTypes.TimeAmps AndAlso
 					                   (CurveViewer.PDViewer Is Nothing OrElse CurveViewer.PDViewer.ToolStripButtonSettingGripsVisible.Checked)
 					s.visibility = If(_s2HideEmpty, vdFigure.VisibilityEnum.Visible, vdFigure.VisibilityEnum.Invisible)
 				End If
