@@ -348,7 +348,7 @@ Partial Public Class CurveViewer
     ''' The devs are checked at each MouseUp (?) over the PD. If the list is different from the old one, new curves are added.
     ''' </summary>
     ''' <param name="devs">List of browser nodes, elements, plants, DeviceIn and other elements added to the curve diagram.</param>
-    Public Sub InitDevs(ByVal devs As List(Of Object)) 'TASK-436: 1.Parametri devs da list(Of element) a List(object)
+    Public Sub InitDevs(ByVal devs As List(Of Object))
         Me.GMPoint = Nothing
         Me.SelectivityItemsToDraw = Nothing
         ' When devs is Nothing, DevsNo keeps its previous count while ActiveDevs becomes Nothing.
