@@ -644,7 +644,7 @@ next_code:
             ' carries the overload, the conductor is hidden, the load is a non-rectifier inverter,
             ' or the db is a fault end point at most 3 m long (3 included).
             If (TypeOf Parent Is supply AndAlso CType(Parent, supply).OverloadByMainIncomerEffective) OrElse
-                HideConductor OrElse (InverterLoad AndAlso Not IsRectifierInverter) OrElse (FaultEndPoint AndAlso length <= 3) Then      'Inverter load #184
+                HideConductor OrElse (InverterLoad AndAlso Not IsRectifierInverter) OrElse (FaultEndPoint AndAlso length <= 3) Then      'Inverter load
                 Return True
             End If
         End If
