@@ -218,10 +218,10 @@ Partial Public Class PDEditor
             Else
                 lF.Add(_x)
             End If
-            For Each ggg As DeviceFamelyXBinder In lF
-                For Each hh In ggg.DeviceInXBinders
-                    If hh.HasSettings Then
-                        Dim x As XElement = hh.GetSettings(DeviceIn.DeviceSetting.SettingTypes.ST)
+            For Each familyBinder As DeviceFamelyXBinder In lF
+                For Each deviceBinder In familyBinder.DeviceInXBinders
+                    If deviceBinder.HasSettings Then
+                        Dim x As XElement = deviceBinder.GetSettings(DeviceIn.DeviceSetting.SettingTypes.ST)
                         If x IsNot Nothing Then
                             If x.Attribute("UseStep") IsNot Nothing Then
                                 Dim uS As String = x.Attribute("UseStep").Value
@@ -270,10 +270,10 @@ Partial Public Class PDEditor
             Else
                 lF.Add(_x)
             End If
-            For Each ggg As DeviceFamelyXBinder In lF
-                For Each hh In ggg.DeviceInXBinders
-                    If hh.HasSettings Then
-                        Dim x As XElement = hh.GetSettings(DeviceIn.DeviceSetting.SettingTypes.IC)
+            For Each familyBinder As DeviceFamelyXBinder In lF
+                For Each deviceBinder In familyBinder.DeviceInXBinders
+                    If deviceBinder.HasSettings Then
+                        Dim x As XElement = deviceBinder.GetSettings(DeviceIn.DeviceSetting.SettingTypes.IC)
                         If x IsNot Nothing Then
                             If x.Attribute("UseStep") IsNot Nothing Then
                                 Dim uS As String = x.Attribute("UseStep").Value
