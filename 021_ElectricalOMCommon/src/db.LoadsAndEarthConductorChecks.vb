@@ -325,9 +325,9 @@ Partial Public Class db
         If Not HideConductor Then
             Return Me
         End If
-        For Each dddd As element In Nodes
-            If TypeOf dddd Is db Then
-                Return DirectCast(dddd, db).getConsumerMainsBoardForMainEarthConductorTableCheck
+        For Each childElement As element In Nodes
+            If TypeOf childElement Is db Then
+                Return DirectCast(childElement, db).getConsumerMainsBoardForMainEarthConductorTableCheck
             End If
         Next
 
@@ -387,9 +387,9 @@ Partial Public Class db
                 If isTT Then
                     If ___rcdTime = 0 Then
                         Dim value = 0.0
-                        For Each dddd As element In .Nodes
-                            If TypeOf dddd Is db Then
-                                Dim tmpTime = DirectCast(dddd, db).getRCDTimeForMainEarthConductorAdiabaticCheck(isTT, False)
+                        For Each childElement As element In .Nodes
+                            If TypeOf childElement Is db Then
+                                Dim tmpTime = DirectCast(childElement, db).getRCDTimeForMainEarthConductorAdiabaticCheck(isTT, False)
                                 If tmpTime > 0 Then
                                     If value = 0 Then
                                         value = tmpTime
@@ -683,19 +683,19 @@ Partial Public Class db
     End Function
 
     Function NoCableParentToSupply()
-        Dim dddd = Parent
+        Dim ancestorNode = Parent
         Dim out = True
         ' Walks up through db ancestors only and stops at the first node that is not a db. The
         ' result is False at the first one with a visible conductor, a CPD or an incomer SC. It is
         ' True when there is no parent.
-        While dddd IsNot Nothing AndAlso dddd.TreeNodeType = TreeNode.EnumTreeNodeType.DB
-            With DirectCast(dddd, db)
+        While ancestorNode IsNot Nothing AndAlso ancestorNode.TreeNodeType = TreeNode.EnumTreeNodeType.DB
+            With DirectCast(ancestorNode, db)
                 If Not .HideConductor OrElse .useCPD OrElse .useIncomerSC Then
                     out = False
                     Exit While
                 End If
             End With
-            dddd = dddd.Parent
+            ancestorNode = ancestorNode.Parent
         End While
         Return out
     End Function
