@@ -319,18 +319,18 @@ Partial Public Class db
         Private Shared Function _remove_auto_nodes(board As db) As Boolean
             If board.isSwitchboard Then Return True
             ' Iterates over a copy because RemoveWithCircuit changes board.Nodes.
-            For Each nn In New List(Of ElectricalOMCommon.Tree.TreeNode)(board.Nodes.Cast(Of ElectricalOMCommon.Tree.TreeNode))
-                Dim nnn = TryCast(nn, spare)
-                If nnn IsNot Nothing AndAlso nnn._auto_node Then
+            For Each boardNode In New List(Of ElectricalOMCommon.Tree.TreeNode)(board.Nodes.Cast(Of ElectricalOMCommon.Tree.TreeNode))
+                Dim autoSpare = TryCast(boardNode, spare)
+                If autoSpare IsNot Nothing AndAlso autoSpare._auto_node Then
                     ' Failure to clear the switchboard links is ignored, and the node is still
                     ' removed.
                     Try
-                        nnn.Switchboard.AutoSpareNode = Nothing
-                        nnn.Switchboard.TreeNode.auto_node_way = 0
+                        autoSpare.Switchboard.AutoSpareNode = Nothing
+                        autoSpare.Switchboard.TreeNode.auto_node_way = 0
                     Catch ex As Exception
 
                     End Try
-                    board.Nodes.RemoveWithCircuit(nnn)
+                    board.Nodes.RemoveWithCircuit(autoSpare)
                 End If
             Next
             Return True
