@@ -164,9 +164,9 @@ Overridable Property ShowMethodProp As Boolean
         Set(ByVal value As Double)
             ' The new length is stored before the equality check and no undo entry is recorded, so
             ' callers that need undo must record it themselves.
-            Dim AAA As Double = _length
+            Dim previousLength As Double = _length
             _length = value
-            If AAA = value Then Exit Property
+            If previousLength = value Then Exit Property
             ' A hidden length has nothing to redraw, so the cable symbol is refreshed only when
             ' ShowLength is on.
             If Not ShowLength Then Exit Property
