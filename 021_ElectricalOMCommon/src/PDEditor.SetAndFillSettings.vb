@@ -82,18 +82,18 @@ Partial Public Class PDEditor
         End If
 
         If x.Element("Settings").Element("LTs") Is Nothing Then
-            Dim ee As New XElement("LT",
+            Dim settingEntry As New XElement("LT",
                                    New XAttribute("Setting", "tr"),
                                    New XAttribute("Type", "0"),
                                    New XAttribute("RatingMultiplier", "6"),
                                    New XAttribute("Track", "1"),
                                    New XAttribute("Slope", "-2"),
                                    New XAttribute("Default", "15"))
-            Dim er = New XElement("LTs")
+            Dim settingList = New XElement("LTs")
 
-            er.Add(ee)
+            settingList.Add(settingEntry)
 
-            x.Element("Settings").Add(er)
+            x.Element("Settings").Add(settingList)
         End If
 
         Dim refLTs As XElement = Nothing
@@ -154,16 +154,16 @@ Partial Public Class PDEditor
 
         If x.Element("Settings").Element("SCs") Is Nothing Then
             ' A new SC takes its name from the text box, with "Isd" used when the box is empty.
-            Dim ee As New XElement("SC",
+            Dim settingEntry As New XElement("SC",
                                    New XAttribute("Setting", If(TextBoxSCSettingName.Text.Length > 0, TextBoxSCSettingName.Text, "Isd")),
                                    New XAttribute("HasOff", "false"),
                                    New XAttribute("Default", "4"))
 
-            Dim er = New XElement("SCs")
+            Dim settingList = New XElement("SCs")
 
-            er.Add(ee)
+            settingList.Add(settingEntry)
 
-            x.Element("Settings").Add(er)
+            x.Element("Settings").Add(settingList)
         End If
 
         Dim refLTs = x.Element("Settings").Element("SCs").Element("SC")
@@ -204,18 +204,18 @@ Partial Public Class PDEditor
         End If
 
         If x.Element("Settings").Element("STs") Is Nothing Then
-            Dim ee As New XElement("ST",
+            Dim settingEntry As New XElement("ST",
                                    New XAttribute("Setting", "tsd"),
                                    New XAttribute("HasOff", "false"),
                                    New XAttribute("I2t", "1"),
                                    New XAttribute("I2t_multiplier", "10"),
                                    New XAttribute("Default", "0.1"))
 
-            Dim er = New XElement("STs")
+            Dim settingList = New XElement("STs")
 
-            er.Add(ee)
+            settingList.Add(settingEntry)
 
-            x.Element("Settings").Add(er)
+            x.Element("Settings").Add(settingList)
         End If
 
         Dim refLTs = x.Element("Settings").Element("STs").Element("ST")
@@ -255,16 +255,16 @@ Partial Public Class PDEditor
         End If
 
         If x.Element("Settings").Element("ICs") Is Nothing Then
-            Dim ee As New XElement("IC",
+            Dim settingEntry As New XElement("IC",
                                    New XAttribute("Setting", "Ii"),
                                    New XAttribute("HasOff", "false"),
                                    New XAttribute("Default", "10"))
 
-            Dim er = New XElement("ICs")
+            Dim settingList = New XElement("ICs")
 
-            er.Add(ee)
+            settingList.Add(settingEntry)
 
-            x.Element("Settings").Add(er)
+            x.Element("Settings").Add(settingList)
         End If
 
         Dim refLTs = x.Element("Settings").Element("ICs").Element("IC")
@@ -303,9 +303,9 @@ Partial Public Class PDEditor
         End If
 
         If x.Element("Settings").Element("GCs") Is Nothing Then
-            Dim er = New XElement("GCs")
+            Dim settingList = New XElement("GCs")
 
-            x.Element("Settings").Add(er)
+            x.Element("Settings").Add(settingList)
         End If
 
         ' Ground-fault rows go straight under GCs, with no per-setting element between them.
@@ -347,9 +347,9 @@ Partial Public Class PDEditor
         If x.Element("Settings").Element("GTs") Is Nothing Then
             ' The I2t attributes are set only when GTs is first created. An existing GTs keeps its
             ' own values.
-            Dim er = New XElement("GTs", New XAttribute("I2t", "1"), New XAttribute("I2t_multiplier", "1"))
+            Dim settingList = New XElement("GTs", New XAttribute("I2t", "1"), New XAttribute("I2t_multiplier", "1"))
 
-            x.Element("Settings").Add(er)
+            x.Element("Settings").Add(settingList)
         End If
 
         ' Ground-time rows go straight under GTs. RemoveNodes keeps the I2t attributes.
