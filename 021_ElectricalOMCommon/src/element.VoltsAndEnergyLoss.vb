@@ -171,22 +171,22 @@ Namespace Global.ElectricalOMCommon
                         If sup.OverloadByMainIncomer = True AndAlso sup.MainDb IsNot Nothing Then
                             Dim db As db = sup.MainDb
                             If db.OverloadAtEndPoint = True AndAlso db.useCPD = False AndAlso db.useIncomerSC = False Then
-                                Dim ee = db.OverloadRunToDevices()
-                                If ee.HasDevices Then
-                                    db.VoltageStepForFaultLevel = ee.VoltStep
-                                    VoltStep = ee.VoltStep
-                                    eff_elem = ee.Devices(0)
-                                    FromInn = ee.Inn
+                                Dim overloadRun = db.OverloadRunToDevices()
+                                If overloadRun.HasDevices Then
+                                    db.VoltageStepForFaultLevel = overloadRun.VoltStep
+                                    VoltStep = overloadRun.VoltStep
+                                    eff_elem = overloadRun.Devices(0)
+                                    FromInn = overloadRun.Inn
                                     Return Math.Round(FromInn * VoltStep, 2)
                                 End If
                             ElseIf db.OverloadAtEndPoint = True AndAlso db.Nodes.Count = 1 AndAlso CType(db.Nodes(0), element).VoltsPhase = db.VoltsPhase AndAlso db.DC = CType(db.Nodes(0), element).DC Then
                                 ' Passing db.VoltageStepForFaultLevel ByRef makes the single
                                 ' child's search store its step on the main DB.
-                                Dim ee = CType(db.Nodes(0), element).getInnEffective(CType(db.Nodes(0), element).Inn, db, db.VoltageStepForFaultLevel, eff_elem)
-                                If ee > 0 Then
-                                    FromInn = ee
+                                Dim effectiveInn = CType(db.Nodes(0), element).getInnEffective(CType(db.Nodes(0), element).Inn, db, db.VoltageStepForFaultLevel, eff_elem)
+                                If effectiveInn > 0 Then
+                                    FromInn = effectiveInn
                                     VoltStep = db.VoltageStepForFaultLevel
-                                    Return ee
+                                    Return effectiveInn
                                 End If
                             End If
                         End If
