@@ -429,8 +429,8 @@
         ' its last value.
         For Each it In If(text, "").Split("|"c)
             Dim d As New Dictionary(Of String, RelayValueSet)
-            For Each ee In it.Split(";"c)
-                Dim a = ee.Split("="c)
+            For Each keyValue In it.Split(";"c)
+                Dim a = keyValue.Split("="c)
                 If a.Length = 2 Then
                     Dim v = RelayValueSet.Parse(a(1))
                     If v IsNot Nothing Then
@@ -484,12 +484,12 @@
         ' labels contain "=".
         For Each it In If(text, "").Split("|"c)
             Dim d As New Dictionary(Of String, String)
-            For Each ee In it.Split(";"c)
-                Dim eq = ee.IndexOf("="c)
+            For Each keyValue In it.Split(";"c)
+                Dim eq = keyValue.IndexOf("="c)
                 If eq > 0 Then
-                    Dim v = ee.Substring(eq + 1).Trim
+                    Dim v = keyValue.Substring(eq + 1).Trim
                     If v <> "" Then
-                        d(ee.Substring(0, eq).Trim.ToLowerInvariant) = v
+                        d(keyValue.Substring(0, eq).Trim.ToLowerInvariant) = v
                     End If
                 End If
             Next
