@@ -191,16 +191,16 @@ Partial Public Class CurveViewer
         ' at 0.2 s gives 50000 and is shown rounded as 50000.
         Dim k = i * i * t
 
-        Dim ss = New List(Of String)
+        Dim labelLines = New List(Of String)
 
-        ss.Add(text)
-        ss.Add("I = " & FaultText(i))
-        ss.Add("t = " & MarkTimeText(t) & " s")
-        ss.Add("I²t = k²S² = " _
+        labelLines.Add(text)
+        labelLines.Add("I = " & FaultText(i))
+        labelLines.Add("t = " & MarkTimeText(t) & " s")
+        labelLines.Add("I²t = k²S² = " _
        & If(k >= 100000, k.ToString("0.00E+0", Globalization.CultureInfo.InvariantCulture),
             Math.Round(k).ToString(Globalization.CultureInfo.InvariantCulture)) _
       & " A²s")
-        Return ss
+        Return labelLines
 
     End Function
 
@@ -356,7 +356,7 @@ Partial Public Class CurveViewer
             t.Curves.Add(InrushPointPolyline(i))
             t.Rows = Function(fig, p)
                          Dim pt = getCurvePointValues(p)
-                         Dim ss As New List(Of String)
+                         Dim labelLines As New List(Of String)
 
                          Dim text As String
                          If i.subject Is Nothing Then
@@ -370,21 +370,21 @@ Partial Public Class CurveViewer
                              text = If((f.Label Is Nothing) OrElse
                                        (f.Label = ""), CableKey(f), f.Label)
                          End If
-                         If text IsNot Nothing Then ss.Add(text)
+                         If text IsNot Nothing Then labelLines.Add(text)
 
                          Dim mult = If(i.multiplier = 0,
                                            "Ibe",
                                        "Imag = " & LabelNumber(i.multiplier) & "×Ibe")
                          If TypeOf (i.subject) Is supply Then
-                             ss.Add(mult)
-                             ss.Add("Imag = " & LabelNumber(pt.x) & " A")
-                             ss.Add("t = " & LabelNumber(pt.y) & " sec")
+                             labelLines.Add(mult)
+                             labelLines.Add("Imag = " & LabelNumber(pt.x) & " A")
+                             labelLines.Add("t = " & LabelNumber(pt.y) & " sec")
                          Else
-                             ss.Add("Imag = " & LabelNumber(pt.x) & " A, " _
+                             labelLines.Add("Imag = " & LabelNumber(pt.x) & " A, " _
                                         & "t = " & LabelNumber(pt.y) & " sec," _
                                         & " " & mult)
                          End If
-                         Return ss
+                         Return labelLines
                      End Function
             lst.Add(t)
         Next
@@ -443,20 +443,20 @@ Partial Public Class CurveViewer
                 If(OverloadCurve IsNot Nothing, OverloadCurve.Description, "Motor O/L")}
         End If
 
-        Dim ss = New List(Of String) From {
+        Dim labelLines = New List(Of String) From {
             "Motor O/L" & If(String.IsNullOrWhiteSpace(desc), "", " - " & desc.Trim())}
         ' When a relay is known, its own class is shown instead of the selected class.
         If relay IsNot Nothing Then
-            ss.Add(OverloadRelayCurve.RelayText(relay))
+            labelLines.Add(OverloadRelayCurve.RelayText(relay))
             Dim relayClass = OverloadRelayCurve.RelayClass(relay)
             If relayClass <> OverloadRelayCurve.EnumOverloadClass.NA Then
-                ss.Add(OverloadRelayCurve.ClassText(relayClass, ENG))
+                labelLines.Add(OverloadRelayCurve.ClassText(relayClass, ENG))
             End If
         ElseIf cls <> OverloadRelayCurve.EnumOverloadClass.NA Then
-            ss.Add(OverloadRelayCurve.ClassText(cls, ENG))
+            labelLines.Add(OverloadRelayCurve.ClassText(cls, ENG))
         End If
-        ss.Add("Ir = " & LabelNumber(setting) & " A")
-        Return ss
+        labelLines.Add("Ir = " & LabelNumber(setting) & " A")
+        Return labelLines
     End Function
 
     Private Function LineLabelTargetOf(ByVal fig As vdPolyline) As LineLabelTarget
