@@ -875,33 +875,33 @@ Partial Public Class CurveViewer
                         pos.y = posy
                     Else
                         ' Trovo il box del precedente
-                        Dim ll As LegendShape = allcurves(thisIndex - 1).LegendShape
+                        Dim previousLegend As LegendShape = allcurves(thisIndex - 1).LegendShape
                         ' Within a column the legend stacks under the previous one, lower by that
                         ' legend's measured height plus its _Raise, which is 4.5 when it has
                         ' parent labels and 0 otherwise.
-                        pos.y = ll.Origin.y - ll.HeightEntities.GetBoundingBox(True, True).Height - ll._Raise
+                        pos.y = previousLegend.Origin.y - previousLegend.HeightEntities.GetBoundingBox(True, True).Height - previousLegend._Raise
 
                         ' With parent labels, the first label bar goes 3 below the previous
                         ' legend's earth bar. Without that bar, it goes 1.5 below the previous
                         ' chain bottom, which matches the 1.5 rise of the first stem.
                         If Not Double.IsNaN(_FirstParentBar) Then
-                            If Not Double.IsNaN(ll._BarY) Then
-                                pos.y = ll.Origin.y + ll._BarY - 3 - _FirstParentBar
-                            ElseIf Not Double.IsNaN(ll._ChainBottom) Then
-                                pos.y = ll.Origin.y + ll._ChainBottom - 1.5 - _FirstParentBar
+                            If Not Double.IsNaN(previousLegend._BarY) Then
+                                pos.y = previousLegend.Origin.y + previousLegend._BarY - 3 - _FirstParentBar
+                            ElseIf Not Double.IsNaN(previousLegend._ChainBottom) Then
+                                pos.y = previousLegend.Origin.y + previousLegend._ChainBottom - 1.5 - _FirstParentBar
                             End If
                         Else
                             ' Without parent labels, a previous legend whose supply is drawn below
                             ' pushes this one down. This chain top then sits at least 1.5 under
                             ' that chain's bottom.
-                            If ll._SupplyBelow AndAlso Not Double.IsNaN(ll._ChainBottom) AndAlso Not Double.IsNaN(_ChainTop) Then
-                                pos.y = Math.Min(pos.y, ll.Origin.y + ll._ChainBottom - 1.5 - _ChainTop)
+                            If previousLegend._SupplyBelow AndAlso Not Double.IsNaN(previousLegend._ChainBottom) AndAlso Not Double.IsNaN(_ChainTop) Then
+                                pos.y = Math.Min(pos.y, previousLegend.Origin.y + previousLegend._ChainBottom - 1.5 - _ChainTop)
                             End If
                         End If
                         ' Whatever rule applied above, the box top stays at least 1 unit under the
                         ' previous box bottom. Math.Min only ever lowers pos.y.
-                        If Not Double.IsNaN(_BoxTop) AndAlso Not Double.IsNaN(ll._BoxBottom) Then
-                            pos.y = Math.Min(pos.y, ll.Origin.y + ll._BoxBottom - 1 - _BoxTop)
+                        If Not Double.IsNaN(_BoxTop) AndAlso Not Double.IsNaN(previousLegend._BoxBottom) Then
+                            pos.y = Math.Min(pos.y, previousLegend.Origin.y + previousLegend._BoxBottom - 1 - _BoxTop)
                         End If
                     End If
 
@@ -913,14 +913,14 @@ Partial Public Class CurveViewer
 
                     If lineIndex <> thisIndex AndAlso Not Double.IsNaN(_ChainTop) Then
 
-                        Dim ll As LegendShape = allcurves(thisIndex - 1).LegendShape
+                        Dim previousLegend As LegendShape = allcurves(thisIndex - 1).LegendShape
 
-                        If ll IsNot Nothing AndAlso Not Double.IsNaN(ll._ChainBottom) Then
+                        If previousLegend IsNot Nothing AndAlso Not Double.IsNaN(previousLegend._ChainBottom) Then
                             ' Converts the previous chain bottom into this legend's local frame.
                             ' Legends in one column share lineX, so both chains use _ChainX. The
                             ' link is drawn only when more than 0.01 of gap is left above this
                             ' chain top.
-                            Dim bottom As Double = ll.Origin.y + ll._ChainBottom - pos.y
+                            Dim bottom As Double = previousLegend.Origin.y + previousLegend._ChainBottom - pos.y
                             If bottom > _ChainTop + 0.01 Then
                                 Dim line = New MiviTro.Professional.vdFigures.vdLine(Document, New MiviTro.Geometry.gPoint(_ChainX, _ChainTop), New MiviTro.Geometry.gPoint(_ChainX, bottom))
                                 line.PenColor.SystemColor = Drawing.Color.Black
@@ -931,15 +931,15 @@ Partial Public Class CurveViewer
                     End If
 
                     If lineIndex = thisIndex AndAlso thisIndex > 0 AndAlso Not Double.IsNaN(_ChainTop) Then
-                        Dim ll As LegendShape = allcurves(thisIndex - 1).LegendShape
+                        Dim previousLegend As LegendShape = allcurves(thisIndex - 1).LegendShape
 
-                        If ll IsNot Nothing AndAlso Not Double.IsNaN(ll._ChainBottom) Then
+                        If previousLegend IsNot Nothing AndAlso Not Double.IsNaN(previousLegend._ChainBottom) Then
 
                             ' The head of a later column links back to the end of the previous
                             ' column with an elbow. It runs down 2.5 from the previous chain
                             ' bottom, across to 2.5 left of this legend's extents, vertically to
                             ' this chain top, then across to _ChainX.
-                            Dim endpoint As New MiviTro.Geometry.gPoint(ll.Origin.x + ll._ChainX - pos.x, ll.Origin.y + ll._ChainBottom - pos.y)
+                            Dim endpoint As New MiviTro.Geometry.gPoint(previousLegend.Origin.x + previousLegend._ChainX - pos.x, previousLegend.Origin.y + previousLegend._ChainBottom - pos.y)
                             Dim startpoint As New MiviTro.Geometry.gPoint(_ChainX, _ChainTop)
 
                             Dim midy = endpoint.y - 2.5
