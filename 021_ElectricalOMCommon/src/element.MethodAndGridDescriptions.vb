@@ -511,11 +511,11 @@ Partial Public Class element
             ' Descriptions of 100 or more characters are cut to 98 plus "...", but only when the
             ' reference is included.
             If (print_string.Length >= 100) Then print_string = print_string.Substring(0, 98) & "..."
-            Dim kk As String = ""
-            If this.cable_core = 1 Then kk = "m_"
+            Dim keyPrefix As String = ""
+            If this.cable_core = 1 Then keyPrefix = "m_"
             Dim reference17 As String = instalationMethod("reference17")
             ' Single-core cables use the m_ reference when present, otherwise reference17.
-            If instalationMethod.ContainsKey(kk & "reference17") Then reference17 = instalationMethod(kk & "reference17")
+            If instalationMethod.ContainsKey(keyPrefix & "reference17") Then reference17 = instalationMethod(keyPrefix & "reference17")
             If this.IsBusbar Then
                 ' With inclMethod False, only "Busbar" or the bare reference is returned.
                 If Not inclMethod Then Return "Busbar"
