@@ -192,10 +192,10 @@ ret:
     ''' </summary>
     Public Function verifyIsPhPh(db As db) As Boolean
         If TypeOf db.Parent Is db Then
-            Dim dd = DirectCast(db.Parent, db)
-            If dd.type = 1 AndAlso dd.IsPhPh() = True Then
+            Dim grandparentBoard = DirectCast(db.Parent, db)
+            If grandparentBoard.type = 1 AndAlso grandparentBoard.IsPhPh() = True Then
                 Return True
-            ElseIf dd.type = 3 Then
+            ElseIf grandparentBoard.type = 3 Then
                 Return True
             End If
         End If
@@ -307,7 +307,7 @@ ret:
             If ptg IsNot Nothing Then
                 Dim ctm = CType(ptg.Source._graphic.ECSMatrix, MiviTro.Geometry.Matrix)
                 Dim index As Double = ptg._find_real_index_from_node_index([me], [me].Parent)
-                Dim kk As Integer = 1
+                Dim wayInCircuit As Integer = 1
                 ' Non-switchboard kind 0 boards that are not split take the matrix of the
                 ' level holding this index, so boxes land where that level is drawn.
                 If (TypeOf [me].Parent Is db) AndAlso (DirectCast([me].Parent, db).isSwitchboard = False) AndAlso (CDbl(DirectCast([me].Parent, db).kind) = 0) Then
@@ -364,11 +364,11 @@ ret:
                         If (figvisible.visibility = MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum.Visible AndAlso ((active_lay Is Nothing) OrElse figvisible.Layer Is active_lay)) Or setVisibility Then ' the way is visible add to box list
                             Dim box As New MiviTro.Geometry.Box(figvisible.BoundingBox)
                             box.TransformBy(ctm)
-                            ' kk is the 1-based position of the way inside the circuit. For a
+                            ' wayInCircuit is the 1-based position of the way inside the circuit. For a
                             ' DP three-phase setting, a position whose digit is not in
                             ' TwoPhaseType is hidden and gets no box, e.g. "13" hides the
                             ' second way.
-                            If [me].type = 3 AndAlso [me].TypeElement IsNot Nothing AndAlso [me].TypeElement.ThreePhaseSetting = FinalCircuitType.EnumThreePhaseSettings.DP AndAlso Not [me].TwoPhaseType.Contains(CStr(kk)) Then
+                            If [me].type = 3 AndAlso [me].TypeElement IsNot Nothing AndAlso [me].TypeElement.ThreePhaseSetting = FinalCircuitType.EnumThreePhaseSettings.DP AndAlso Not [me].TwoPhaseType.Contains(CStr(wayInCircuit)) Then
                                 If setVisibility Then
                                     If figvisible.visibility = MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum.Visible Then
                                         figvisible.visibility = MiviTro.Professional.vdPrimaries.vdFigure.VisibilityEnum.Invisible
@@ -392,7 +392,7 @@ ret:
                             End If
                         End If
                     End If
-                    kk += 1
+                    wayInCircuit += 1
                 Next
             End If
             Return result
