@@ -12,15 +12,15 @@ Public Class FireAlarm3_Design
 
         Dim props() As Reflection.PropertyInfo = Me.GetType.GetProperties()
 
-        For Each pp As Reflection.PropertyInfo In props
+        For Each prop As Reflection.PropertyInfo In props
             ' Copies only properties that can be both read and written, so the computed _tick
             ' properties and CertificateType are skipped. Names containing "SupplySettings" or
             ' "InspectrionItems" are excluded by substring match, which also excludes any other
             ' property whose name contains either text.
-            If pp.CanRead AndAlso pp.CanWrite AndAlso Not pp.Name.Contains("SupplySettings") AndAlso Not pp.Name.Contains("InspectrionItems") Then
+            If prop.CanRead AndAlso prop.CanWrite AndAlso Not prop.Name.Contains("SupplySettings") AndAlso Not prop.Name.Contains("InspectrionItems") Then
                 ' Assigns the value as it is. The strings and Booleans end up independent, but the
                 ' object held in Specs is the same instance in both certificates.
-                cert.GetType.GetProperty(pp.Name).SetValue(cert, pp.GetValue(Me, Nothing), Nothing)
+                cert.GetType.GetProperty(prop.Name).SetValue(cert, prop.GetValue(Me, Nothing), Nothing)
             End If
         Next
 
@@ -247,9 +247,9 @@ Public Class FireAlarm4_DeviceList
             Dim ddt As FireAlarmDevice = New FireAlarmDevice
             Dim props() As Reflection.PropertyInfo = Me.GetType.GetProperties()
 
-            For Each pp As Reflection.PropertyInfo In props
-                If pp.CanRead AndAlso pp.CanWrite Then
-                    ddt.GetType.GetProperty(pp.Name).SetValue(ddt, pp.GetValue(Me, Nothing), Nothing)
+            For Each prop As Reflection.PropertyInfo In props
+                If prop.CanRead AndAlso prop.CanWrite Then
+                    ddt.GetType.GetProperty(prop.Name).SetValue(ddt, prop.GetValue(Me, Nothing), Nothing)
                 End If
             Next
 
@@ -309,11 +309,11 @@ Public Class FireAlarm4_DeviceList
         Dim cert As FireAlarm4_DeviceList = New FireAlarm4_DeviceList
         Dim props() As Reflection.PropertyInfo = Me.GetType.GetProperties()
 
-        For Each pp As Reflection.PropertyInfo In props
+        For Each prop As Reflection.PropertyInfo In props
             ' DeviceList is left out of the property copy so the new certificate gets its own list
             ' below, not a reference to this one.
-            If pp.CanRead AndAlso pp.CanWrite AndAlso Not pp.Name.Contains("SupplySettings") AndAlso Not pp.Name.Contains("InspectrionItems") AndAlso Not pp.Name.Contains("DeviceList") Then
-                cert.GetType.GetProperty(pp.Name).SetValue(cert, pp.GetValue(Me, Nothing), Nothing)
+            If prop.CanRead AndAlso prop.CanWrite AndAlso Not prop.Name.Contains("SupplySettings") AndAlso Not prop.Name.Contains("InspectrionItems") AndAlso Not prop.Name.Contains("DeviceList") Then
+                cert.GetType.GetProperty(prop.Name).SetValue(cert, prop.GetValue(Me, Nothing), Nothing)
             End If
         Next
         cert.DeviceList = New List(Of FireAlarmDevice)
