@@ -70,14 +70,14 @@ Partial Public Class PDEditor
                                 End If
                             Next
                             'rename
-                            Dim ii = 0
+                            Dim lcIndex = 0
                             For Each ele In dev.x.Element("Settings").Element("LCs").Elements
                                 If ele.Attribute("Setting") IsNot Nothing Then
                                     ' With more than one LC, the first is the unsymmetrical one.
                                     ' For three LCs the labels are Io, Ir, Ir by default, and Ir1,
                                     ' Ir2, Ir for Hager. With a single LC it becomes Ir, or Ir2
                                     ' for Hager.
-                                    If ii = 0 AndAlso numLCS > 1 Then 'unsymetrical LC
+                                    If lcIndex = 0 AndAlso numLCS > 1 Then 'unsymetrical LC
                                         If TreeView1.SelectedNode.Parent.Text = "Terasaki" Then
                                             ele.Attribute("Setting").Value = "In"
                                         ElseIf TreeView1.SelectedNode.Parent.Text = "Hager" Then
@@ -88,8 +88,8 @@ Partial Public Class PDEditor
 
                                     Else
                                         ' numLCS is at least 1 whenever this branch runs, so only
-                                        ' ii = 1 matters here.
-                                        If numLCS <> 0 AndAlso ii = 1 Then
+                                        ' lcIndex = 1 matters here.
+                                        If numLCS <> 0 AndAlso lcIndex = 1 Then
                                             If TreeView1.SelectedNode.Parent.Text = "Hager" Then
                                                 ele.Attribute("Setting").Value = "Ir2"
                                             Else
@@ -100,7 +100,7 @@ Partial Public Class PDEditor
                                         End If
 
                                     End If
-                                    ii += 1
+                                    lcIndex += 1
                                 End If
                             Next
                         End If
@@ -206,12 +206,12 @@ Partial Public Class PDEditor
                                     End If
                                 Next
                                 'rename
-                                Dim ii = 0
+                                Dim lcIndex = 0
                                 ' With more than one LC, the first becomes In for Terasaki. Every
                                 ' other LC becomes I1.
                                 For Each ele In dev.x.Element("Settings").Element("LCs").Elements
                                     If ele.Attribute("Setting") IsNot Nothing Then
-                                        If ii = 0 AndAlso numLCS > 1 Then 'unsymetrical LC
+                                        If lcIndex = 0 AndAlso numLCS > 1 Then 'unsymetrical LC
                                             If TreeView1.SelectedNode.Parent.Text = "Terasaki" Then
                                                 ele.Attribute("Setting").Value = "In"
                                             Else
@@ -220,7 +220,7 @@ Partial Public Class PDEditor
                                         Else
                                             ele.Attribute("Setting").Value = "I1"
                                         End If
-                                        ii += 1
+                                        lcIndex += 1
                                     End If
                                 Next
                             End If
