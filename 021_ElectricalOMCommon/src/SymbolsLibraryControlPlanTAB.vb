@@ -644,14 +644,14 @@ Public Class SymbolsLibraryControlPlanTAB
 
 
                 If ActiveDoc IsNot Nothing Then
-                    Dim bb As vdBlock = ActiveDoc.Blocks.FindName(ssd.SaveToBlock.Name)
-                    If bb IsNot Nothing Then
+                    Dim planBlock As vdBlock = ActiveDoc.Blocks.FindName(ssd.SaveToBlock.Name)
+                    If planBlock IsNot Nothing Then
                         ' "Dirty" is the marker ReBuildDirtyBlock checks; without it the rebuild
                         ' does nothing.
-                        bb.Label = "Dirty"
+                        planBlock.Label = "Dirty"
                     End If
                     Dim origBl As vdBlock = Me.SymbolsDocumentComponent.Document.Blocks.FindName(ssd.SaveToBlock.Name)
-                    ReBuildDirtyBlock(bb, origBl)
+                    ReBuildDirtyBlock(planBlock, origBl)
                 End If
                 Me.SymbolsDocumentComponent.Document.Open(VDFFile)
                 refreshSymbols()
