@@ -197,18 +197,18 @@ Partial Public Class supply
 
         If cp2.MobileObservations IsNot Nothing Then
             MobileObservations = New List(Of DBObservation)
-            For Each oo In cp2.MobileObservations
+            For Each mobileObservation In cp2.MobileObservations
                 ' Each observation and, below, each limitation is cloned with Nothing passed in.
                 ' The copy's lists are new, so changing their membership does not affect the
                 ' source.
-                MobileObservations.Add(oo.Clone(Nothing))
+                MobileObservations.Add(mobileObservation.Clone(Nothing))
             Next
         End If
 
         If cp2.MobileLimitations IsNot Nothing Then
             MobileLimitations = New List(Of Limitation)
-            For Each ll In cp2.MobileLimitations
-                MobileLimitations.Add(ll.Clone(Nothing))
+            For Each mobileLimitation In cp2.MobileLimitations
+                MobileLimitations.Add(mobileLimitation.Clone(Nothing))
             Next
         End If
 
