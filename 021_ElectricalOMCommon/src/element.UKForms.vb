@@ -328,12 +328,12 @@ Partial Public Class element
     Public Function getSupplyFromForReport() As String
         ' Way numbers within 0.1 above an integer round down to it: 3.05 gives Ceiling(2.95) = 3,
         ' but 3.2 gives 4 and 3.0 gives 3.
-        Dim ss = " (Way " & Math.Ceiling(next_way - 0.1) & ")"
+        Dim wayText = " (Way " & Math.Ceiling(next_way - 0.1) & ")"
         Dim element As element = Me
 
         Dim supplyText As String = ""
         If TypeOf element.ParentForSchedules() Is db Then
-            supplyText = CType(element.ParentForSchedules(), db).Description & ss
+            supplyText = CType(element.ParentForSchedules(), db).Description & wayText
         ElseIf element.ParentForSchedules() IsNot Nothing Then
             supplyText = element.ParentForSchedules().Text
         End If
