@@ -123,13 +123,13 @@ Partial Public Class element
                     ' Parallel sources are listed after this supply, skipping itself, e.g. "TX1 +
                     ' TX2".
                     If s.RunningParallelSourcesCount > 1 Then
-                        For Each ss In s._RunningParallelSources
-                            If ss IsNot s Then prefix &= " + " & ss.Text
+                        For Each parallelSource In s._RunningParallelSources
+                            If parallelSource IsNot s Then prefix &= " + " & parallelSource.Text
                         Next
                     End If
                     If s.RunningParallelNonIndenticalSourcesCount > 1 Then
-                        For Each ss In s._RunningParallelSourcesNonIdentical
-                            If ss IsNot s Then prefix &= " + " & ss.Text
+                        For Each parallelSource In s._RunningParallelSourcesNonIdentical
+                            If parallelSource IsNot s Then prefix &= " + " & parallelSource.Text
                         Next
                     End If
                     Return prefix
