@@ -504,8 +504,8 @@ Partial Public Class db
         If BusbarId.Length = 0 Then
             out += "Generic"
         Else
-            Dim bbb As BusbarBinder = GlobalData.Busbars(BusbarId)
-            out += bbb.Famely.Manufacture.Description & " " & bbb.Famely.Description
+            Dim busbarEntry As BusbarBinder = GlobalData.Busbars(BusbarId)
+            out += busbarEntry.Famely.Manufacture.Description & " " & busbarEntry.Famely.Description
         End If
         Return out
     End Function
