@@ -277,8 +277,8 @@ Partial Public Class db
 
         For i = 0 To 5
             Dim yp = allY(i)
-            For Each pp In paths
-                yp -= pp.PathY(i)
+            For Each tiePath In paths
+                yp -= tiePath.PathY(i)
             Next
 
             ' Nothing is returned when the paths from this board account for the whole parallel
