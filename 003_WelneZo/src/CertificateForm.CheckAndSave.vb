@@ -225,24 +225,24 @@ Partial Public Class CertificateForm
                 ' on.
                 activePageForValidation = page
 
-                For Each cc As Control In page.Controls
+                For Each pageControl As Control In page.Controls
                     If sender Is ToolStripButtonEmptyNA Then
                         ' N/A mode always passes highlight and NA as True, whatever the Check
                         ' toggle state.
-                        SearchHighlightEmpy(cc, True, True)
+                        SearchHighlightEmpy(pageControl, True, True)
                     Else
-                        SearchHighlightEmpy(cc, ToolStripButtonCheck.Checked, False)
+                        SearchHighlightEmpy(pageControl, ToolStripButtonCheck.Checked, False)
                     End If
                 Next
             Next
 
         ElseIf pageselected IsNot Nothing Then
             activePageForValidation = pageselected
-            For Each cc As Control In pageselected.Controls
+            For Each pageControl As Control In pageselected.Controls
                 If sender Is ToolStripButtonEmptyNA Then
-                    SearchHighlightEmpy(cc, True, True)
+                    SearchHighlightEmpy(pageControl, True, True)
                 Else
-                    SearchHighlightEmpy(cc, ToolStripButtonCheck.Checked, False)
+                    SearchHighlightEmpy(pageControl, ToolStripButtonCheck.Checked, False)
                 End If
             Next
         End If
@@ -267,8 +267,8 @@ Partial Public Class CertificateForm
     Sub SearchHighlightEmpy(c As Control, highlight As Boolean, NA As Boolean)
 
         If Not HighlightEmpy(c, highlight, NA) Then
-            For Each cc As Control In c.Controls
-                SearchHighlightEmpy(cc, highlight, NA)
+            For Each childControl As Control In c.Controls
+                SearchHighlightEmpy(childControl, highlight, NA)
             Next
         End If
 
