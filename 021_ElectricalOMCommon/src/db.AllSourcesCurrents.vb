@@ -22,7 +22,7 @@ Partial Public Class db
         If Not IsMotorStarter Then
             GlobalData.UnderParallelOperationSumbit = True
 
-            Dim ci As Object = Me.ExtendedTag.getThePatentCoupledSwitchboard
+            Dim coupler As Object = Me.ExtendedTag.getThePatentCoupledSwitchboard
 
             ' Stale switches are only collected here and removed after the loop, because removing
             ' them inside it would change the collection being enumerated.
@@ -34,14 +34,14 @@ Partial Public Class db
                         ' A non-negative index means the switch's tag is one of the coupler's own
                         ' switchboards. Otherwise the switch is handled through its supplies
                         ' below.
-                        Dim index As Integer = ci.Switchboards.indexOf(sw.ExtendedTag)
+                        Dim index As Integer = coupler.Switchboards.indexOf(sw.ExtendedTag)
 
                         If index >= 0 Then
                             ' Settings are matched first, so the supply-side copy and the regrow
                             ' that follow work from the updated settings.
                             CType(sw.ExtendedTag.Treenode, db).MatchDeviceAndCableProperties(Me)
 
-                            ci.CopySupplySideDevices(ci.Switchboards.Item(index))
+                            coupler.CopySupplySideDevices(coupler.Switchboards.Item(index))
 
                             Dim sw_in_ci As Object = sw.ExtendedTag.Switchboards.IndexOf(sw.ExtendedTag)
 
@@ -52,7 +52,7 @@ Partial Public Class db
                         Else
                             ' A switchboard that is neither listed by nor contained in the coupler
                             ' is dropped from ParallelSwitches.
-                            If Not ci.CouplerContainsSwitchBoard(sw.ExtendedTag) Then
+                            If Not coupler.CouplerContainsSwitchBoard(sw.ExtendedTag) Then
                                 delete_list.Add(sw)
                             Else
                                 Dim index_in_ci As Object = sw.ExtendedTag.Switchboards.IndexOf(sw.ExtendedTag)
