@@ -23,17 +23,17 @@ Partial Public Class TextEditor
         Set(value As MiviTro.Professional.vdPrimaries.vdFigure)
             _entity = value
             If value Is Nothing Then Return
-            Dim o As Object = value
-            TextBox1.Text = CStr(o.TextString)
-            NumericUpDownHeight.Value = CDec(Math.Min(Math.Max(CDbl(o.Height), CDbl(NumericUpDownHeight.Minimum)), CDbl(NumericUpDownHeight.Maximum)))
+            Dim textFigure As Object = value
+            TextBox1.Text = CStr(textFigure.TextString)
+            NumericUpDownHeight.Value = CDec(Math.Min(Math.Max(CDbl(textFigure.Height), CDbl(NumericUpDownHeight.Minimum)), CDbl(NumericUpDownHeight.Maximum)))
         End Set
     End Property
 
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         If _entity IsNot Nothing Then
-            Dim o As Object = _entity
-            o.TextString = TextBox1.Text
-            o.Height = CDbl(NumericUpDownHeight.Value)
+            Dim textFigure As Object = _entity
+            textFigure.TextString = TextBox1.Text
+            textFigure.Height = CDbl(NumericUpDownHeight.Value)
             If Not InsetAction Then
                 _entity.Update()
                 If _entity.Document IsNot Nothing Then _entity.Document.Redraw(True)
