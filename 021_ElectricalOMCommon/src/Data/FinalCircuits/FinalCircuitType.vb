@@ -385,7 +385,7 @@ Public Class FinalCircuitType
             ' apply.
             If GlobalData.IsASNZS3000 AndAlso GlobalData.ASNZSNewZealand Then
                 If IsASNZSResidential(premises) Then
-                    Return DiversityCategory = 0 OrElse RequiresRCD
+                    Return DiversityCategory = EnumDiversityCategories.Lighting OrElse RequiresRCD
                 End If
                 Return _RequiresRCD
             End If
@@ -399,7 +399,7 @@ Public Class FinalCircuitType
                 ElseIf circuitRating > 32 Then
                     Return False
                 Else
-                    Return DiversityCategory = 0 OrElse RequiresRCD
+                    Return DiversityCategory = EnumDiversityCategories.Lighting OrElse RequiresRCD
                 End If
             End If
 
@@ -408,7 +408,7 @@ Public Class FinalCircuitType
             ' publicly accessible street-lighting circuit needs an RCD, and any other
             ' street-lighting type is exempt even in a dwelling. Otherwise an RCD is required only
             ' in a dwelling house, and all remaining cases fall through to RequiresRCD.
-            If GlobalData.IsAny18thEdition AndAlso DiversityCategory = 0 Then
+            If GlobalData.IsAny18thEdition AndAlso DiversityCategory = EnumDiversityCategories.Lighting Then
                 If parent.StreetLight Then
                     If parent.StreetLigtingCircuitType = Element.EnumStreetLigtingCircuitType.NonHighWayPublicAccesible Then
                         Return True
@@ -446,18 +446,18 @@ Public Class FinalCircuitType
                 ' In New Zealand, residential lighting, socket outlets and cookers with a socket
                 ' always need 30 mA protection. Every other case defers to the stored flag, gated
                 ' by RequiresRCD.
-                If IsASNZSResidential(premises) AndAlso (DiversityCategory = 0 OrElse Me.DiversityCategory = EnumDiversityCategories.SocketOutlets OrElse Me.DiversityCategory = EnumDiversityCategories.CookingApplianceWithSocket) Then Return True
+                If IsASNZSResidential(premises) AndAlso (DiversityCategory = EnumDiversityCategories.Lighting OrElse Me.DiversityCategory = EnumDiversityCategories.SocketOutlets OrElse Me.DiversityCategory = EnumDiversityCategories.CookingApplianceWithSocket) Then Return True
                 Return Me.RequiresRCD30mA
             End If
 
             If GlobalData.IsASNZS3000 Then
                 ' Under AS/NZS outside New Zealand, any residential circuit, and lighting, socket
                 ' outlets or cookers with a socket anywhere, need 30 mA protection.
-                If IsASNZSResidential(premises) OrElse DiversityCategory = 0 OrElse Me.DiversityCategory = EnumDiversityCategories.SocketOutlets OrElse Me.DiversityCategory = EnumDiversityCategories.CookingApplianceWithSocket Then Return True
+                If IsASNZSResidential(premises) OrElse DiversityCategory = EnumDiversityCategories.Lighting OrElse Me.DiversityCategory = EnumDiversityCategories.SocketOutlets OrElse Me.DiversityCategory = EnumDiversityCategories.CookingApplianceWithSocket Then Return True
                 Return Me.RequiresRCD30mA
             End If
 
-            If GlobalData.IsAny18thEdition AndAlso DiversityCategory = 0 Then
+            If GlobalData.IsAny18thEdition AndAlso DiversityCategory = EnumDiversityCategories.Lighting Then
                 If premises IsNot Nothing AndAlso premises.PremisesType = PremisesSettings.EnumPremisesType.DwellingHouse Then Return True
                 If publicLights = Element.EnumStreetLigtingCircuitType.NonHighWayPublicAccesible Then Return True
             End If
