@@ -407,7 +407,7 @@ Partial Public Class DevicesSequence
                 Double.TryParse(r.Cells(4).Value, rowFault)
                 dic_faults.Add(r.Index, rowFault * 1000)
                 Dim rowNode As ElectricalOMCommon.Tree.TreeNode = CType(r.Cells(0).Value, ElectricalOMCommon.Tree.TreeNode)
-                If rowNode.TreeNodeType = 0 Then
+                If rowNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
                     Dim rowSupply As supply = CType(rowNode, supply)
                     If r.Cells(2).Value.ToString.StartsWith("HV:") Then
                         If rowSupply.OpSeqFaultHV > 0 Then
@@ -440,7 +440,7 @@ Partial Public Class DevicesSequence
         End If
         firstMax = -1
         While node IsNot Nothing
-            If node.TreeNodeType = 0 Then
+            If node.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
                 Dim sup As supply = CType(node, supply)
                 If sup.MainDb() IsNot Nothing Then
                     Dim supDb As db = sup.MainDb()
@@ -952,7 +952,7 @@ Partial Public Class DevicesSequence
                 If TypeOf r.Cells(0).Value Is ElectricalOMCommon.Tree.TreeNode Then
                     dic_faults(r.Index) = value * 1000
                     Dim rowNode As ElectricalOMCommon.Tree.TreeNode = CType(r.Cells(0).Value, ElectricalOMCommon.Tree.TreeNode)
-                    If rowNode.TreeNodeType = 0 Then
+                    If rowNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
                         Dim rowSupply As supply = CType(rowNode, supply)
                         If r.Cells(2).Value.ToString.StartsWith("HV:") Then
                             rowSupply.OpSeqFaultHV = dic_faults(r.Index)
@@ -988,7 +988,7 @@ Partial Public Class DevicesSequence
             If TypeOf DataGridView1.Rows(DataGridView1.SelectedCells(0).RowIndex).Cells(0).Value Is ElectricalOMCommon.Tree.TreeNode Then
                 dic_faults(DataGridView1.SelectedCells(0).RowIndex) = value * 1000
                 Dim rowNode As ElectricalOMCommon.Tree.TreeNode = CType(DataGridView1.Rows(DataGridView1.SelectedCells(0).RowIndex).Cells(0).Value, ElectricalOMCommon.Tree.TreeNode)
-                If rowNode.TreeNodeType = 0 Then
+                If rowNode.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
                     Dim rowSupply As supply = CType(rowNode, supply)
                     If DataGridView1.Rows(DataGridView1.SelectedCells(0).RowIndex).Cells(2).Value.ToString.StartsWith("HV:") Then
                         rowSupply.OpSeqFaultHV = dic_faults(DataGridView1.SelectedCells(0).RowIndex)
