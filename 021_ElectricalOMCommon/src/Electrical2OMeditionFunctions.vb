@@ -306,7 +306,7 @@ Partial Public Module Electrical2OMeditionFunctions
         Dim isTransformerCTE As Boolean = False
         Dim calcVoltages As Boolean
         ' TreeNodeType 0 is treated as a supply and cast to one.
-        If element.TreeNodeType = 0 Then
+        If element.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
             calcVoltages = False 'no calculations needed
             Dim supplyElement As supply = DirectCast(element, supply)
             connection = supplyElement.SupplyConnection
@@ -336,7 +336,7 @@ Partial Public Module Electrical2OMeditionFunctions
             Dim ElementInOM As element = DirectCast(element, element)
             calcVoltages = True ' calculations needed
             connection = ElementInOM.SupplyConnection
-            If ElementInOM.ParentForSchedules Is Nothing = False AndAlso ElementInOM.ParentForSchedules.TreeNodeType = 0 Then
+            If ElementInOM.ParentForSchedules Is Nothing = False AndAlso ElementInOM.ParentForSchedules.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Supply Then
                 Dim supplyElement As supply = DirectCast(ElementInOM.ParentForSchedules, supply)
                 If phase = 1 Then
                     supplyVoltage = supplyElement.VoltsPhase
