@@ -26,7 +26,7 @@ Partial Public Class supply
         If VoltDropSetting = 0 Then
             ' Final circuits with diversity category 0 get 3%. Everything else gets 5%.
             If element.TreeNodeType = TreeNode.EnumTreeNodeType.FC Then
-                If element.TypeElement IsNot Nothing AndAlso element.TypeElement.DiversityCategory = 0 Then
+                If element.TypeElement IsNot Nothing AndAlso element.TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                     Return 3
                 Else
                     Return 5
@@ -36,7 +36,7 @@ Partial Public Class supply
             End If
         ElseIf VoltDropSetting = 1 Then
             If element.TreeNodeType = TreeNode.EnumTreeNodeType.FC Then
-                If element.TypeElement IsNot Nothing AndAlso element.TypeElement.DiversityCategory = 0 Then
+                If element.TypeElement IsNot Nothing AndAlso element.TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting Then
                     ' The final-circuit flag picks between the circuit share and the whole-route
                     ' limit: 3 or 6 for category 0, and 5 or 8 for other final circuits.
                     If isForFinalCircuit Then
@@ -67,7 +67,7 @@ Partial Public Class supply
                     If _max_valtage_drop_lights = 0 Then
                         _max_valtage_drop_lights = t
                     End If
-                    If (element.TreeNodeType = TreeNode.EnumTreeNodeType.FC) AndAlso (element.TypeElement IsNot Nothing) AndAlso (element.TypeElement.DiversityCategory = 0) Then
+                    If (element.TreeNodeType = TreeNode.EnumTreeNodeType.FC) AndAlso (element.TypeElement IsNot Nothing) AndAlso (element.TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.Lighting) Then
                         t = _max_valtage_drop_lights
                     End If
                     ' The element's parent must be a db. Any other parent type makes DirectCast
