@@ -844,7 +844,7 @@ Overridable Property ShowMethodProp As Boolean
     End Property
     Public Overridable Function NoNeutal() As Boolean
         ' No neutral means a phase-to-phase circuit, or type 3 with a nonzero ThreePhaseSetting.
-        If IsPhPh() OrElse (type = 3 AndAlso TypeElement IsNot Nothing AndAlso TypeElement.ThreePhaseSetting <> 0) Then Return True
+        If IsPhPh() OrElse (type = 3 AndAlso TypeElement IsNot Nothing AndAlso TypeElement.ThreePhaseSetting <> Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TPN) Then Return True
         Return False
     End Function
     Public Overridable Function IsDeltaConnection() As Boolean
