@@ -30,7 +30,7 @@ Namespace Global.ElectricalOMCommon
                     getVoltsStringReport = "L-L " & Math.Round(VoltsThreePhase, 2) & "V" & vbNewLine & "L-N " & Math.Round(VoltsPhase, 2) & "V"
                 End If
             ElseIf TreeNodeType = EnumTreeNodeType.FC Then
-                If TypeElement IsNot Nothing AndAlso TypeElement.ThreePhaseSetting = 0 Then
+                If TypeElement IsNot Nothing AndAlso TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TPN Then
                     getVoltsStringReport = "L-L " & Math.Round(VoltsThreePhase, 2) & "V" & vbNewLine & "L-N " & Math.Round(VoltsPhase, 2) & "V"
                 Else
                     getVoltsStringReport = "L-L " & Math.Round(VoltsThreePhase, 2) & "V"
@@ -45,7 +45,7 @@ Namespace Global.ElectricalOMCommon
         Public Overridable Function getVoltsStringForSelectivitySequence() As String
             If type = 1 AndAlso ActiveSupply IsNot Nothing AndAlso ActiveSupply.type = 1 Then
                 getVoltsStringForSelectivitySequence = VoltsPhase & "V"
-            ElseIf TypeElement IsNot Nothing AndAlso TypeElement.ThreePhaseSetting = 0 Then
+            ElseIf TypeElement IsNot Nothing AndAlso TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TPN Then
                 getVoltsStringForSelectivitySequence = VoltsThreePhase & "/" & VoltsPhase & "V"
             Else
                 If IsPhPh() Then
