@@ -187,7 +187,7 @@ Partial Public Class supply
     End Property
     Public Function CalcVoltageRegulation() As Double
         ' A setting of 0 turns regulation off.
-        If (VoltageRegulationSetting = 0) Then
+        If (VoltageRegulationSetting = EnumVoltageRegulationSetting.None) Then
             Return 0
         Else
             Dim V1Phase = VoltsPhase
