@@ -433,7 +433,7 @@ Public Class ProjectData
                 For Each f In GlobalData._spHt
                     If f.IsPFC OrElse f.IsPVPanel Then
                         toRem.Add(f)
-                    ElseIf GlobalData.CoreRegulation <> 0 Then
+                    ElseIf GlobalData.CoreRegulation <> GlobalData.EnumCoreRegulation.BS7671 Then
                         If f.RingCircuit AndAlso f.DiversityCategory = FinalCircuitType.EnumDiversityCategories.SocketOutlets Then
                             toRem.Add(f)
                         ElseIf f.LightingWithGearLosses Then
@@ -521,7 +521,7 @@ Public Class ProjectData
                 For Each f In GlobalData._spHtNoSpare
                     If f.IsPFC OrElse f.IsSpare OrElse f.IsPVPanel Then
                         toRem.Add(f)
-                    ElseIf GlobalData.CoreRegulation <> 0 Then
+                    ElseIf GlobalData.CoreRegulation <> GlobalData.EnumCoreRegulation.BS7671 Then
                         If f.RingCircuit AndAlso f.DiversityCategory = FinalCircuitType.EnumDiversityCategories.SocketOutlets Then
                             toRem.Add(f)
                         ElseIf f.LightingWithGearLosses Then
