@@ -153,10 +153,10 @@ Public Class BoardCharacteristics
 
     End Sub
     Public Sub ShowImages()
-        Dim bc As New DBImages
-        bc._init(Me._dbtest)
-        bc.ShowDialog(Me)
-        bc.Dispose()
+        Dim imagesDialog As New DBImages
+        imagesDialog._init(Me._dbtest)
+        imagesDialog.ShowDialog(Me)
+        imagesDialog.Dispose()
     End Sub
     ''' <summary>
     ''' A Nothing argument leaves both the current board and the controls untouched.
@@ -282,13 +282,13 @@ Public Class BoardCharacteristics
     ''' </summary>
     Private Sub SimpleButtonTester_1_Click(sender As Object, e As EventArgs) Handles SimpleButtonTester_1.Click
 
-        Dim bc As New TestInstrumentDevicesList
-        bc.ActSelection = True
-        bc.CheckBoxFilterMultiFunctional.Checked = True
-        If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            TextEditMultiFunctional.Text = bc.GetSelection()
+        Dim instrumentDialog As New TestInstrumentDevicesList
+        instrumentDialog.ActSelection = True
+        instrumentDialog.CheckBoxFilterMultiFunctional.Checked = True
+        If instrumentDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            TextEditMultiFunctional.Text = instrumentDialog.GetSelection()
         End If
-        bc.Dispose()
+        instrumentDialog.Dispose()
 
     End Sub
 
@@ -297,13 +297,13 @@ Public Class BoardCharacteristics
     ''' </summary>
     Private Sub SimpleButton1_Click(sender As Object, e As EventArgs) Handles SimpleButton1.Click
 
-        Dim bc As New TestInstrumentDevicesList
-        bc.ActSelection = True
-        bc.CheckBoxFilterInsulation.Checked = True
-        If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            TextEditInstulation.Text = bc.GetSelection()
+        Dim instrumentDialog As New TestInstrumentDevicesList
+        instrumentDialog.ActSelection = True
+        instrumentDialog.CheckBoxFilterInsulation.Checked = True
+        If instrumentDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            TextEditInstulation.Text = instrumentDialog.GetSelection()
         End If
-        bc.Dispose()
+        instrumentDialog.Dispose()
 
     End Sub
 
@@ -312,13 +312,13 @@ Public Class BoardCharacteristics
     ''' </summary>
     Private Sub SimpleButton2_Click(sender As Object, e As EventArgs) Handles SimpleButton2.Click
 
-        Dim bc As New TestInstrumentDevicesList
-        bc.ActSelection = True
-        bc.CheckBoxFilterRCD.Checked = True
-        If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            TextEditRCD.Text = bc.GetSelection()
+        Dim instrumentDialog As New TestInstrumentDevicesList
+        instrumentDialog.ActSelection = True
+        instrumentDialog.CheckBoxFilterRCD.Checked = True
+        If instrumentDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            TextEditRCD.Text = instrumentDialog.GetSelection()
         End If
-        bc.Dispose()
+        instrumentDialog.Dispose()
 
     End Sub
 
@@ -327,13 +327,13 @@ Public Class BoardCharacteristics
     ''' </summary>
     Private Sub SimpleButton3_Click(sender As Object, e As EventArgs) Handles SimpleButton3.Click
 
-        Dim bc As New TestInstrumentDevicesList
-        bc.ActSelection = True
-        bc.CheckBoxFilterContinuity.Checked = True
-        If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            TextEditContinuity.Text = bc.GetSelection()
+        Dim instrumentDialog As New TestInstrumentDevicesList
+        instrumentDialog.ActSelection = True
+        instrumentDialog.CheckBoxFilterContinuity.Checked = True
+        If instrumentDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            TextEditContinuity.Text = instrumentDialog.GetSelection()
         End If
-        bc.Dispose()
+        instrumentDialog.Dispose()
 
     End Sub
 
@@ -342,13 +342,13 @@ Public Class BoardCharacteristics
     ''' </summary>
     Private Sub SimpleButton4_Click(sender As Object, e As EventArgs) Handles SimpleButton4.Click
 
-        Dim bc As New TestInstrumentDevicesList
-        bc.ActSelection = True
-        bc.CheckBoxFilterZs.Checked = True
-        If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            TextEditZs.Text = bc.GetSelection()
+        Dim instrumentDialog As New TestInstrumentDevicesList
+        instrumentDialog.ActSelection = True
+        instrumentDialog.CheckBoxFilterZs.Checked = True
+        If instrumentDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            TextEditZs.Text = instrumentDialog.GetSelection()
         End If
-        bc.Dispose()
+        instrumentDialog.Dispose()
 
     End Sub
 
@@ -357,13 +357,13 @@ Public Class BoardCharacteristics
     ''' </summary>
     Private Sub SimpleButton5_Click(sender As Object, e As EventArgs) Handles SimpleButton5.Click
 
-        Dim bc As New TestInstrumentDevicesList
-        bc.ActSelection = True
-        bc.CheckBoxFilterEarthingElectrode.Checked = True
-        If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            TextEditEarthElectrode.Text = bc.GetSelection()
+        Dim instrumentDialog As New TestInstrumentDevicesList
+        instrumentDialog.ActSelection = True
+        instrumentDialog.CheckBoxFilterEarthingElectrode.Checked = True
+        If instrumentDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            TextEditEarthElectrode.Text = instrumentDialog.GetSelection()
         End If
-        bc.Dispose()
+        instrumentDialog.Dispose()
 
     End Sub
 
@@ -373,37 +373,37 @@ Public Class BoardCharacteristics
     ''' </summary>
     Private Sub SimpleButton6_Click(sender As Object, e As EventArgs) Handles SimpleButton6.Click
 
-        Dim bc As New EngineersList
-        bc.ActSelection = True
-        bc.CheckBoxFilterTester.Checked = True
+        Dim engineerDialog As New EngineersList
+        engineerDialog.ActSelection = True
+        engineerDialog.CheckBoxFilterTester.Checked = True
         If _dbtest IsNot Nothing Then
             If _dbtest.Certificate IsNot Nothing Then
-                If _dbtest.Certificate.AssociatedCompanyID IsNot Nothing Then bc.SelectedCompanyID = _dbtest.Certificate.AssociatedCompanyID
+                If _dbtest.Certificate.AssociatedCompanyID IsNot Nothing Then engineerDialog.SelectedCompanyID = _dbtest.Certificate.AssociatedCompanyID
             End If
         End If
 
-        If bc.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            ComboboxTested_Name.Text = bc.GetSelectionFullName()
-            If bc.SelectionEngineer IsNot Nothing Then
+        If engineerDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            ComboboxTested_Name.Text = engineerDialog.GetSelectionFullName()
+            If engineerDialog.SelectionEngineer IsNot Nothing Then
 
                 ' Stores the engineer's signature path for Save and apply-to-all.
-                ComboboxTested_Name.Tag = bc.SelectionEngineer._row.SignatureFile
-                TextEditTesterPosition.Text = bc.SelectionEngineer._row.Title
+                ComboboxTested_Name.Tag = engineerDialog.SelectionEngineer._row.SignatureFile
+                TextEditTesterPosition.Text = engineerDialog.SelectionEngineer._row.Title
 
                 Try
                     ' The signature box is only ticked here, never cleared. An engineer without a
                     ' signature file leaves any earlier tick in place.
-                    If File.Exists(bc.SelectionEngineer._row.SignatureFile) Then ChecboxTested_UseSignature.Checked = True
+                    If File.Exists(engineerDialog.SelectionEngineer._row.SignatureFile) Then ChecboxTested_UseSignature.Checked = True
                 Catch ex As Exception
 
                 End Try
 
 
-                If bc.SelectionEngineer._row IsNot Nothing Then
+                If engineerDialog.SelectionEngineer._row IsNot Nothing Then
                     ' Each default instrument is applied only when its ID is non-empty and matches
                     ' a row. Blank or unknown IDs leave that field as it was.
                     If MessageBox.Show("Fill the engineer's default test instruments?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                        With bc.SelectionEngineer._row
+                        With engineerDialog.SelectionEngineer._row
                             If .DefaultInstrumentMultiFunction IsNot Nothing AndAlso .DefaultInstrumentMultiFunction.Length > 0 Then
                                 Dim oInstrumentDataTable As DataSetUKForms.InstrumentDataTable = UKForms.InstrumentTA.GetDataByID(.DefaultInstrumentMultiFunction)
                                 Dim oInstrumentRow As DataSetUKForms.InstrumentRow = Nothing
@@ -460,7 +460,7 @@ Public Class BoardCharacteristics
                 End If
             End If
         End If
-        bc.Dispose()
+        engineerDialog.Dispose()
 
     End Sub
 
