@@ -252,7 +252,7 @@ Partial Public Class MaterialCost
         values(2) = Functions.getGUID(False)
         DataGridCustomized.Rows.Add(values)
 
-        ' (#7333) GUID is used for sorting and migration aims
+        ' GUID is used for sorting and migration aims
         Dim newNode As XmlNode = XMLDoc.CreateNode(XmlNodeType.Element, "Custom", "")
         Dim attribute As XmlAttribute = XMLDoc.CreateAttribute("index")
         ' Records the new row's position as Rows.Count - 1 after the add.
@@ -391,7 +391,7 @@ Partial Public Class MaterialCost
         values(3) = Functions.getGUID(False)
         DataGridOtherDevices.Rows.Add(values)
 
-        ' (#7333) GUID is used for sorting and migration aims
+        ' GUID is used for sorting and migration aims
         Dim newNode As XmlNode = XMLDoc.CreateNode(XmlNodeType.Element, "OtherDevice", "")
         Dim attribute As XmlAttribute = XMLDoc.CreateAttribute("index")
         attribute.Value = DataGridOtherDevices.Rows.Count - 1
@@ -476,7 +476,7 @@ Partial Public Class MaterialCost
             CustomReportInitializer.MiscCosts.Add(hTable)
         End If
 
-        ' (#7928) Update the ProjectData immediately so that we are sure that the items are saved
+        ' Update the ProjectData immediately so that we are sure that the items are saved
         If CurrentProjectData IsNot Nothing Then
             Dim LocalHTable As New Hashtable
             LocalHTable.Item("guid") = values(8)

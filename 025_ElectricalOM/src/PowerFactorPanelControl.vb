@@ -82,7 +82,7 @@ Public Class PowerFactorPanelControl
             b.Switching = ""
             b.kVAr = 0
             b.UseReactor = False
-            b.IsSpare = True    ' Rif. bug 1688
+            b.IsSpare = True
         Else
             ' "&" binds looser than "+", so with two banks counted the new name is "Step3".
             b.UseReactor = True
