@@ -94,7 +94,7 @@ Public Class TysoftImport
         Dim _main As main = _ActiveMain()
         ' The returned Guid must be handed back to EnableRedraw at the end; every branch falls
         ' through to that call.
-        Dim selRows As Guid = _main._schematics_control._ptr_root.DisableRedraw()
+        Dim redrawToken As Guid = _main._schematics_control._ptr_root.DisableRedraw()
         _main.Cursor = Cursors.WaitCursor
         Me.Cursor = Cursors.WaitCursor
 
@@ -121,13 +121,13 @@ Public Class TysoftImport
                     Dim undoID2 As Integer = _main.BeginUndo("Tysoft Import Add Selected: " & TreeView1.SelectedNode.Text, True, False)
                     _main.TreeView1.RaiseStartPastingTree()
                     selSupply.Nodes.Add(Data)
-                    Dim layoutom2 As LayoutOM
+                    Dim nodeLayout As LayoutOM
                     ' Undo recording on the board's layout stays off while children are added and
                     ' calcs run, and is switched back on afterwards. The outer BeginUndo/EndUndo
                     ' pair makes the whole import a single undo step.
-                    layoutom2 = Data.Tag
-                    layoutom2._undo_active = False
-                    layoutom2.CompactedMode = True
+                    nodeLayout = Data.Tag
+                    nodeLayout._undo_active = False
+                    nodeLayout.CompactedMode = True
                     For Each node As TreeNode In TreeView1.SelectedNode.Nodes
                         Dim i As element = _main.copy_any(node, False, False)
                         Data.Nodes.Add(i)
@@ -135,7 +135,7 @@ Public Class TysoftImport
                     ' Set before ApplyCalcs so the calcs run without a CPD for a main switch.
                     If isMainSwitch Then Data.useCPD = False
                     PDimportFunctions.ApplyCalcs(Data, _main, True, False, False)
-                    layoutom2._undo_active = True
+                    nodeLayout._undo_active = True
                     _main.TreeView1.SelectedNode = Data
                     Data.Expand()
                     _main.TreeView1.RaiseStopPastingTree()
@@ -238,11 +238,11 @@ Public Class TysoftImport
 
                         ' The replacement takes the removed circuit's index.
                         parentNode.Nodes.Insert(ix, newElement)
-                        Dim layoutom2 As LayoutOM = Nothing
+                        Dim nodeLayout As LayoutOM = Nothing
                         If TypeOf newElement Is DB Then
-                            layoutom2 = newElement.Tag
-                            layoutom2._undo_active = False
-                            layoutom2.CompactedMode = True
+                            nodeLayout = newElement.Tag
+                            nodeLayout._undo_active = False
+                            nodeLayout.CompactedMode = True
                         End If
                         For Each node As TreeNode In TreeView1.SelectedNode.Nodes
                             Dim i As element = _main.copy_any(node, False, False)
@@ -252,7 +252,7 @@ Public Class TysoftImport
                         For Each j As element In newElement.Nodes
                             PDimportFunctions.ApplyCalcs(j, _main, True, False, False)
                         Next
-                        If Not layoutom2 Is Nothing Then layoutom2._undo_active = True
+                        If Not nodeLayout Is Nothing Then nodeLayout._undo_active = True
                         newElement.Expand()
                         _main.TreeView1.RaiseStopPastingTree()
                         _main.EndUndo(undoID5)
@@ -271,10 +271,10 @@ Public Class TysoftImport
                     ' A switchboard DB is appended directly under the selected circuit.
                     If TypeOf newElement Is DB AndAlso TryCast(newElement, DB).isSwitchboard Then
                         ee.Nodes.Add(newElement)
-                        Dim layoutom2 As LayoutOM
-                        layoutom2 = newElement.Tag
-                        layoutom2._undo_active = False
-                        layoutom2.CompactedMode = True
+                        Dim nodeLayout As LayoutOM
+                        nodeLayout = newElement.Tag
+                        nodeLayout._undo_active = False
+                        nodeLayout.CompactedMode = True
                         For Each node As TreeNode In TreeView1.SelectedNode.Nodes
                             Dim i As element = _main.copy_any(node, False, False)
                             newElement.Nodes.Add(i)
@@ -285,7 +285,7 @@ Public Class TysoftImport
                             CType(newElement, DB).useCPD = False
                         End If
                         PDimportFunctions.ApplyCalcs(newElement, _main, True, True, False)
-                        layoutom2._undo_active = True
+                        nodeLayout._undo_active = True
                     Else
                         ' Otherwise the first spare not taken by a switchboard is replaced in
                         ' place.
@@ -301,11 +301,11 @@ Public Class TysoftImport
                             Dim index = foundSpare.Index
                             ee.Nodes.Remove(foundSpare)
                             ee.Nodes.Insert(index, newElement)
-                            Dim layoutom2 As LayoutOM = Nothing
+                            Dim nodeLayout As LayoutOM = Nothing
                             If TypeOf newElement Is DB Then
-                                layoutom2 = newElement.Tag
-                                layoutom2._undo_active = False
-                                layoutom2.CompactedMode = True
+                                nodeLayout = newElement.Tag
+                                nodeLayout._undo_active = False
+                                nodeLayout.CompactedMode = True
                             End If
                             For Each node2 As TreeNode In TreeView1.SelectedNode.Nodes
                                 Dim i As element = _main.copy_any(node2, False, False)
@@ -316,14 +316,14 @@ Public Class TysoftImport
                             End If
                             PDimportFunctions.ApplyCalcs(newElement, _main, True, True, False)
                             newElement.Expand()
-                            If Not layoutom2 Is Nothing Then layoutom2._undo_active = True
+                            If Not nodeLayout Is Nothing Then nodeLayout._undo_active = True
                         ElseIf ee.TreeNodeType = element.EnumTreeNodeType.EnumDB AndAlso TryCast(ee, DB).isSwitchboard Then
                             ee.Nodes.Add(newElement)
-                            Dim layoutom2 As LayoutOM = Nothing
+                            Dim nodeLayout As LayoutOM = Nothing
                             If TypeOf newElement Is DB Then
-                                layoutom2 = newElement.Tag
-                                layoutom2._undo_active = False
-                                layoutom2.CompactedMode = True
+                                nodeLayout = newElement.Tag
+                                nodeLayout._undo_active = False
+                                nodeLayout.CompactedMode = True
                             End If
                             For Each node2 As TreeNode In TreeView1.SelectedNode.Nodes
                                 Dim i As element = _main.copy_any(node2, False, False)
@@ -334,7 +334,7 @@ Public Class TysoftImport
                             End If
                             PDimportFunctions.ApplyCalcs(newElement, _main, True, True, False)
                             newElement.Expand()
-                            If Not layoutom2 Is Nothing Then layoutom2._undo_active = True
+                            If Not nodeLayout Is Nothing Then nodeLayout._undo_active = True
                         End If
                     End If
                     _main.TreeView1.RaiseStopPastingTree()
@@ -344,7 +344,7 @@ Public Class TysoftImport
         End If
 
         ' Redraw is restored, totals recalculated and cursors reset whichever branch ran.
-        _main._schematics_control._ptr_root.EnableRedraw(selRows, True)
+        _main._schematics_control._ptr_root.EnableRedraw(redrawToken, True)
         _main.updatecalcs(False)
         _main.Cursor = Cursors.Default
         Me.Cursor = Cursors.Default
