@@ -204,7 +204,7 @@ Partial Public Class main
                 ' The token from DisableRedraw must be handed back to EnableRedraw. No Exit Sub
                 ' may be added between here and the end of the change, or redraw, the undo group,
                 ' the tree update and the wait cursor would all stay open.
-                Dim str1 As Guid = plan.DisableRedraw
+                Dim redrawToken As Guid = plan.DisableRedraw
 
                 ' Sienna is the target colour when going to single phase. It is swapped for White
                 ' when the circuit starts out single phase.
@@ -344,7 +344,7 @@ Partial Public Class main
 
                 EndUndo(undo)
 
-                plan.EnableRedraw(str1, True)
+                plan.EnableRedraw(redrawToken, True)
                 ' Zoom comes back from the follow-selection button, not from the value it had
                 ' before.
                 TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked

@@ -205,7 +205,7 @@ Partial Public Class main
                 End If
                 ' The returned Guid must be handed back to EnableRedraw. Every early exit is
                 ' above this line, so each path that disables redraw also re-enables it.
-                Dim dwgFilter As Guid = _schematics_control._ptr_root.DisableRedraw()
+                Dim redrawToken As Guid = _schematics_control._ptr_root.DisableRedraw()
                 Me.Cursor = Cursors.WaitCursor
                 TreeView1.ZoomToNodeAllow = False
                 TreeView1.SkipTreeSelectEvent = True
@@ -317,7 +317,7 @@ Partial Public Class main
                     TreeView1.ZoomToNode(TreeView1.SelectedNode, False)
                 End If
 
-                _schematics_control._ptr_root.EnableRedraw(dwgFilter, True)
+                _schematics_control._ptr_root.EnableRedraw(redrawToken, True)
 
                 ' Recalculation and is_save run only after redraw is enabled again.
                 updatecalcs(False)
@@ -366,7 +366,7 @@ Partial Public Class main
                     End If
                 End If
 
-                Dim dwgFilter As Guid = _schematics_control._ptr_root.DisableRedraw()
+                Dim redrawToken As Guid = _schematics_control._ptr_root.DisableRedraw()
                 Me.Cursor = Cursors.WaitCursor
                 Dim el As New element()
                 el.type = 1 ' in case there is switch in circuit
@@ -435,7 +435,7 @@ Partial Public Class main
                 If TreeView1.SelectedNode IsNot Nothing AndAlso Not TreeView1.SelectedNode.IsVisible Then
                     TreeView1.SelectedNode.EnsureVisible()
                 End If
-                _schematics_control._ptr_root.EnableRedraw(dwgFilter, True)
+                _schematics_control._ptr_root.EnableRedraw(redrawToken, True)
 
                 updatecalcs(False)
                 is_save()
