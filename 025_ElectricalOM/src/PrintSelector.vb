@@ -248,10 +248,10 @@ Public Class PrintSelector
             ' new position so repeated clicks keep moving it.
             If ListBox2.SelectedIndices.Count <= 1 Then
                 Dim ind As Integer = ListBox2.SelectedIndex
-                Dim str1 As Object = ListBox2.SelectedItem
+                Dim movedItem As Object = ListBox2.SelectedItem
                 If ind <> 0 Then
                     ListBox2.Items.RemoveAt(ind)
-                    ListBox2.Items.Insert(ind - 1, str1)
+                    ListBox2.Items.Insert(ind - 1, movedItem)
                     ListBox2.SelectedIndex = ind - 1
                 End If
             End If
@@ -263,10 +263,10 @@ Public Class PrintSelector
             ' The same rule as moving up, with the last index as the limit.
             If ListBox2.SelectedIndices.Count <= 1 Then
                 Dim ind As Integer = ListBox2.SelectedIndex
-                Dim str1 As Object = ListBox2.SelectedItem
+                Dim movedItem As Object = ListBox2.SelectedItem
                 If ind <> ListBox2.Items.Count - 1 Then
                     ListBox2.Items.RemoveAt(ind)
-                    ListBox2.Items.Insert(ind + 1, str1)
+                    ListBox2.Items.Insert(ind + 1, movedItem)
                     ListBox2.SelectedIndex = ind + 1
                 End If
             End If
