@@ -121,13 +121,10 @@ Partial Public Class VELROTEC_FORMS_17
                 ' Dynamic_Panel_9999_ name does not contain Dynamic_Panel_999_, because the text
                 ' after "Panel_" must then be "999_". So the order of these tests does not matter.
                 If selectedPanel.Name = "Panel_999" Or selectedPanel.Name.Contains("Dynamic_Panel_999_") Then
-                    Dim panel999 As Panel = selectedPanel
                     Call Panels_999(selectedPanel, gr, Nothing, -1.5)
                 ElseIf selectedPanel.Name = "Panel_99" Then
-                    Dim panel999 As Panel = selectedPanel
                     Call Panel99_Paint(selectedPanel, gr, Nothing, -1.5)
                 ElseIf selectedPanel.Name = "Panel_9999" Or selectedPanel.Name.Contains("Dynamic_Panel_9999_") Or selectedPanel.Name.Contains("MainDyn_Panel_9999_") Then
-                    Dim panel999 As Panel = selectedPanel
                     Call Panels_9999(selectedPanel, gr, Nothing, -1.5)
                 ElseIf selectedPanel.Name = "Panel_99" Then
                     gr.DrawString(ExtraPageHMY, New Font("Arial", 10, FontStyle.Bold), Brushes.Black, TextBox153.Left, TextBox153.Top)
