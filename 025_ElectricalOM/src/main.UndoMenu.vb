@@ -148,10 +148,10 @@ motorUsage As Integer)
                         ' Industrial rule: up to 10 A counts in full and half of the rest is
                         ' added. Example: Ib = 30 gives (10 + 20 * 0.5) / 30 = 0.6667, stored as
                         ' 0.67.
-                        Dim I5 = (main1.Ib - 10) * 0.5
-                        Dim I7 = 10 + I5
-                        Dim I8 As Double = I7 / main1.Ib
-                        main1.dfSaved = Math.Round(I8, 2)
+                        Dim countedExcess = (main1.Ib - 10) * 0.5
+                        Dim diversifiedIb = 10 + countedExcess
+                        Dim diversityFactor As Double = diversifiedIb / main1.Ib
+                        main1.dfSaved = Math.Round(diversityFactor, 2)
                         If main1.dfSaved > 1 Then
                             main1.dfSaved = 1
                         End If
@@ -165,10 +165,10 @@ motorUsage As Integer)
                     If main2.Ib <= 10 Then
                         main2.dfSaved = 1
                     Else
-                        Dim I5 = (main2.Ib - 10) * 0.5
-                        Dim I7 = 10 + I5
-                        Dim I8 As Double = I7 / main2.Ib
-                        main2.dfSaved = Math.Round(I8, 2)
+                        Dim countedExcess = (main2.Ib - 10) * 0.5
+                        Dim diversifiedIb = 10 + countedExcess
+                        Dim diversityFactor As Double = diversifiedIb / main2.Ib
+                        main2.dfSaved = Math.Round(diversityFactor, 2)
                         If main2.dfSaved > 1 Then
                             main2.dfSaved = 1
                         End If
@@ -183,10 +183,10 @@ motorUsage As Integer)
                         If el13.Ib <= 10 Then
                             el13.dfSaved = 1
                         Else
-                            Dim I5 = (el13.Ib - 10) * 0.5
-                            Dim I7 = 10 + I5
-                            Dim I8 As Double = I7 / el13.Ib
-                            el13.dfSaved = Math.Round(I8, 2)
+                            Dim countedExcess = (el13.Ib - 10) * 0.5
+                            Dim diversifiedIb = 10 + countedExcess
+                            Dim diversityFactor As Double = diversifiedIb / el13.Ib
+                            el13.dfSaved = Math.Round(diversityFactor, 2)
                             If el13.df > 1 Then
                                 el13.dfSaved = 1
                             End If
@@ -204,10 +204,10 @@ motorUsage As Integer)
                     Else
                         ' Same industrial rule with 0.3 for the part above 10 A. Example: Ib = 30
                         ' gives (10 + 20 * 0.3) / 30 = 0.5333, stored as 0.53.
-                        Dim I5 = (main1.Ib - 10) * 0.3
-                        Dim I7 = 10 + I5
-                        Dim I8 As Double = I7 / main1.Ib
-                        main1.dfSaved = Math.Round(I8, 2)
+                        Dim countedExcess = (main1.Ib - 10) * 0.3
+                        Dim diversifiedIb = 10 + countedExcess
+                        Dim diversityFactor As Double = diversifiedIb / main1.Ib
+                        main1.dfSaved = Math.Round(diversityFactor, 2)
                         If main1.dfSaved > 1 Then
                             main1.dfSaved = 1
                         End If
@@ -221,10 +221,10 @@ motorUsage As Integer)
                     If main2.Ib <= 10 Then
                         main2.dfSaved = 1
                     Else
-                        Dim I5 = (main2.Ib - 10) * 0.3
-                        Dim I7 = 10 + I5
-                        Dim I8 As Double = I7 / main2.Ib
-                        main2.dfSaved = Math.Round(I8, 2)
+                        Dim countedExcess = (main2.Ib - 10) * 0.3
+                        Dim diversifiedIb = 10 + countedExcess
+                        Dim diversityFactor As Double = diversifiedIb / main2.Ib
+                        main2.dfSaved = Math.Round(diversityFactor, 2)
                         If main2.dfSaved > 1 Then
                             main2.dfSaved = 1
                         End If
@@ -239,10 +239,10 @@ motorUsage As Integer)
                         If el13.Ib <= 10 Then
                             el13.dfSaved = 1
                         Else
-                            Dim I5 = (el13.Ib - 10) * 0.3
-                            Dim I7 = 10 + I5
-                            Dim I8 As Double = I7 / el13.Ib
-                            el13.dfSaved = Math.Round(I8, 2)
+                            Dim countedExcess = (el13.Ib - 10) * 0.3
+                            Dim diversifiedIb = 10 + countedExcess
+                            Dim diversityFactor As Double = diversifiedIb / el13.Ib
+                            el13.dfSaved = Math.Round(diversityFactor, 2)
                             If el13.df > 1 Then
                                 el13.dfSaved = 1
                             End If
@@ -260,10 +260,10 @@ motorUsage As Integer)
                     Else
                         ' This category starts at 15 A instead of 10. Example: Ib = 45 gives (15 +
                         ' 30 * 0.3) / 45 = 0.5333, stored as 0.53.
-                        Dim I5 = (main1.Ib - 15) * 0.3
-                        Dim I7 = 15 + I5
-                        Dim I8 As Double = I7 / main1.Ib
-                        main1.dfSaved = Math.Round(I8, 2)
+                        Dim countedExcess = (main1.Ib - 15) * 0.3
+                        Dim diversifiedIb = 15 + countedExcess
+                        Dim diversityFactor As Double = diversifiedIb / main1.Ib
+                        main1.dfSaved = Math.Round(diversityFactor, 2)
 
                         If main1.df > 1 Then
                             main1.dfSaved = 1
@@ -278,10 +278,10 @@ motorUsage As Integer)
                     If main2.Ib <= 15 Then
                         main2.dfSaved = 1
                     Else
-                        Dim I5 = (main2.Ib - 15) * 0.3
-                        Dim I7 = 15 + I5
-                        Dim I8 As Double = I7 / main2.Ib
-                        main2.dfSaved = Math.Round(I8, 2)
+                        Dim countedExcess = (main2.Ib - 15) * 0.3
+                        Dim diversifiedIb = 15 + countedExcess
+                        Dim diversityFactor As Double = diversifiedIb / main2.Ib
+                        main2.dfSaved = Math.Round(diversityFactor, 2)
                         If main2.df > 1 Then
                             main2.dfSaved = 1
                         End If
@@ -296,10 +296,10 @@ motorUsage As Integer)
                         If el13.Ib <= 15 Then
                             el13.dfSaved = 1
                         Else
-                            Dim I5 = (el13.Ib - 15) * 0.3
-                            Dim I7 = 15 + I5
-                            Dim I8 As Double = I7 / el13.Ib
-                            el13.dfSaved = Math.Round(I8, 2)
+                            Dim countedExcess = (el13.Ib - 15) * 0.3
+                            Dim diversifiedIb = 15 + countedExcess
+                            Dim diversityFactor As Double = diversifiedIb / el13.Ib
+                            el13.dfSaved = Math.Round(diversityFactor, 2)
                             If el13.df > 1 Then
                                 el13.dfSaved = 1
                             End If
