@@ -472,14 +472,14 @@ skip_tot_dbs:
             DB.SplitZx = 0
             ' Auto-calculated transformer impedance. st = kVA·1000 / (type·V). zzz = Z% · V / st.
             ' For example, 100 kVA, three-phase, 230 V gives st = 144.9 and 4 % gives zzz = 0.0635
-            ' Ω. With cosf 0.3, bb11 = 0.287, zr = 0.0182 Ω and zx = 0.0608 Ω.
+            ' Ω. With cosf 0.3, zrFactor = 0.287, zr = 0.0182 Ω and zx = 0.0608 Ω.
             If DB.IsTransformer AndAlso Not DB._TransformerDC AndAlso DB._TransformerDetails AndAlso DB._TxAutoCalc Then
                 Dim el = DB.type
                 Dim st = DB._TransformerKVA * 1000 / (el * DB.TransformerVoltsPhase)
                 Dim zzz = (DB._TransformerZ_per / 100) * DB.TransformerVoltsPhase / st
                 Dim icosf = (1 / DB._TransformerCosf)
-                Dim bb11 = (1 / (Math.Sqrt(1 + icosf ^ 2)))
-                Dim zr = zzz * bb11
+                Dim zrFactor = (1 / (Math.Sqrt(1 + icosf ^ 2)))
+                Dim zr = zzz * zrFactor
                 Dim zx = Math.Sqrt(zzz * zzz - zr * zr)
                 Dim tx_fact = 1.0
                 If DB.type = 1 Then
@@ -1024,8 +1024,8 @@ lb2:
                             Dim st = DB._TransformerKVA * 1000 / (el * DB.TransformerVoltsPhase)
                             Dim zzz = (DB._TransformerZ_per / 100) * DB.TransformerVoltsPhase / st
                             Dim icosf = (1 / DB._TransformerCosf)
-                            Dim bb11 = (1 / (Math.Sqrt(1 + icosf ^ 2)))
-                            Dim zr = zzz * bb11
+                            Dim zrFactor = (1 / (Math.Sqrt(1 + icosf ^ 2)))
+                            Dim zr = zzz * zrFactor
                             Dim zx = Math.Sqrt(zzz * zzz - zr * zr)
                             If DB.IsSplitPhase AndAlso Not lct.IsPhPh Then
                                 SplitPhaseHalfWindingTx(zr, zx)
@@ -1146,11 +1146,11 @@ lb2:
                             Dim R3ph_c_earth_min_and_max = R3ph_c_min
                             Dim x3ph_c = Math.Sqrt(Ipf * Ipf - (Ipf * DB.TransformerCosf * Ipf * DB.TransformerCosf)) / 1000
                             If DB.IsSplitPhase AndAlso Not lct.IsPhPh Then
-                                Dim xx5 = x3ph_c
-                                Dim xx55 = x3ph_c
-                                DB.SplitHalfWinding(R3ph_c_max, xx5)
-                                DB.SplitHalfWinding(R3ph_c_min, xx55)
-                                x3ph_c = xx5
+                                Dim x_half_max = x3ph_c
+                                Dim x_half_min = x3ph_c
+                                DB.SplitHalfWinding(R3ph_c_max, x_half_max)
+                                DB.SplitHalfWinding(R3ph_c_min, x_half_min)
+                                x3ph_c = x_half_max
                                 R3ph_c_earth_min_and_max = R3ph_c_min
                             End If
 
@@ -1640,8 +1640,8 @@ lb2:
                             Dim st = DB._TransformerKVA * 1000 / (el * DB.TransformerVoltsPhase)
                             Dim zzz = (DB._TransformerZ_per / 100) * DB.TransformerVoltsPhase / st
                             Dim icosf = (1 / DB._TransformerCosf)
-                            Dim bb11 = (1 / (Math.Sqrt(1 + icosf ^ 2)))
-                            Dim zr = zzz * bb11
+                            Dim zrFactor = (1 / (Math.Sqrt(1 + icosf ^ 2)))
+                            Dim zr = zzz * zrFactor
                             Dim zx = Math.Sqrt(zzz * zzz - zr * zr)
                             If DB.IsSplitPhase AndAlso Not lct.IsPhPh Then
                                 SplitPhaseHalfWindingTx(zr, zx)
@@ -1730,11 +1730,11 @@ lb2:
                             Dim R3ph_c_earth_min_and_max = R3ph_c_min
                             Dim x3ph_c = Math.Sqrt(Ipf * Ipf - (Ipf * DB.TransformerCosf * Ipf * DB.TransformerCosf)) / 1000
                             If DB.IsSplitPhase AndAlso Not lct.IsPhPh Then
-                                Dim xx5 = x3ph_c
-                                Dim xx55 = x3ph_c
-                                DB.SplitHalfWinding(R3ph_c_max, xx5)
-                                DB.SplitHalfWinding(R3ph_c_min, xx55)
-                                x3ph_c = xx5
+                                Dim x_half_max = x3ph_c
+                                Dim x_half_min = x3ph_c
+                                DB.SplitHalfWinding(R3ph_c_max, x_half_max)
+                                DB.SplitHalfWinding(R3ph_c_min, x_half_min)
+                                x3ph_c = x_half_max
                                 R3ph_c_earth_min_and_max = R3ph_c_min
                             End If
 
