@@ -495,21 +495,21 @@ Partial Module ReportDataSetFunctions
 
         If dbs.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.db Then
             Dim supplyRowObject As DataSetBoards.BoardRow = DATA.Board.NewBoardRow
-            Dim obj As ElectricalOMCommon.db = DirectCast(dbs, ElectricalOMCommon.db)
+            Dim boardNode As ElectricalOMCommon.db = DirectCast(dbs, ElectricalOMCommon.db)
 
             ' A board excluded from the bill of quantities gets no row but stays visited, so later
             ' calls skip it too.
-            If obj.ExcBOQ = False Then
+            If boardNode.ExcBOQ = False Then
 
-                supplyRowObject.Description = obj.getDescriptionForBoQ
-                supplyRowObject.Supply_from = obj.CostingCode
-                supplyRowObject.phase = obj.Description
+                supplyRowObject.Description = boardNode.getDescriptionForBoQ
+                supplyRowObject.Supply_from = boardNode.CostingCode
+                supplyRowObject.phase = boardNode.Description
                 supplyRowObject.cable = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
-                supplyRowObject.volts = obj.NotesForSchematic
+                supplyRowObject.volts = boardNode.NotesForSchematic
 
                 ' Zs carries the equipment size and Protection the active supplies in this report.
-                supplyRowObject.Zs = obj.getSizeOfEquipmentforReport
-                supplyRowObject.Protection = obj.getActiveSuppliesForReport
+                supplyRowObject.Zs = boardNode.getSizeOfEquipmentforReport
+                supplyRowObject.Protection = boardNode.getActiveSuppliesForReport
                 DATA.Board.Rows.Add(supplyRowObject)
             End If
 
@@ -517,15 +517,15 @@ Partial Module ReportDataSetFunctions
 
         If dbs.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.supply Then
             Dim supplyRowObject As DataSetBoards.BoardRow = DATA.Board.NewBoardRow
-            Dim obj As ElectricalOMCommon.supply = DirectCast(dbs, ElectricalOMCommon.supply)
-            supplyRowObject.Description = obj.getDescriptionForBoQ
-            supplyRowObject.Supply_from = obj.PartNo
-            supplyRowObject.phase = obj.Text
+            Dim supplyNode As ElectricalOMCommon.supply = DirectCast(dbs, ElectricalOMCommon.supply)
+            supplyRowObject.Description = supplyNode.getDescriptionForBoQ
+            supplyRowObject.Supply_from = supplyNode.PartNo
+            supplyRowObject.phase = supplyNode.Text
 
             supplyRowObject.volts = ""
             supplyRowObject.cable = main.Options.ProjectInfoControl1.TextBoxProjectTitle.Text
             ' Supplies have no volts; Zs carries the load as "<kVA> kVA" and Protection is "N/A".
-            supplyRowObject.Zs = obj.LoadKVA & " kVA"
+            supplyRowObject.Zs = supplyNode.LoadKVA & " kVA"
             supplyRowObject.Protection = "N/A"
             DATA.Board.Rows.Add(supplyRowObject)
         End If
