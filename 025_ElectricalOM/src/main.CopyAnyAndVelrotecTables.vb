@@ -239,15 +239,15 @@ Partial Public Class main
             End If
             Return False
         Else
-            Dim flag As Boolean = False
+            Dim supplyHasCircuits As Boolean = False
             ' Passes only if the active supply has children.
             For Each node As TreeNode In TreeView1.Nodes
                 If node Is ActiveSupply AndAlso node.Nodes.Count > 0 Then
-                    flag = True
+                    supplyHasCircuits = True
                     Exit For
                 End If
             Next
-            If Not flag Then
+            If Not supplyHasCircuits Then
                 If lang = "_en" Then
                     MessageBox.Show("Please insert circuits to the active supply by right clicking on it", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
                 Else
