@@ -569,7 +569,7 @@ Partial Public Module Revit
         Dim maximumOfways As Integer = 0
         Dim number_of_ph_all As Integer = 0
         Dim has_bts_classified As Boolean = False
-        Dim xx_teemp_1 As Guid
+        Dim regrowToken As Guid
         ' A second transfer-switch board skips type, naming, ratings and tree placement. Only its
         ' circuits are added below.
         If Not is_ats_2nd_db Then
@@ -1150,7 +1150,7 @@ Partial Public Module Revit
                 ' Regrow stays off while the circuits are added and is turned back on with this
                 ' token after the loop. It is only disabled when the board has a layout and is not
                 ' a busbar section placed above.
-                xx_teemp_1 = CType(active_db.ExtendedTag, LayoutOM).DisableRegrow()
+                regrowToken = CType(active_db.ExtendedTag, LayoutOM).DisableRegrow()
                 ' Nodes queued for removal on this board are removed now and the queue entry is
                 ' dropped.
                 If Not rvt_remove_sp Is Nothing AndAlso rvt_remove_sp.ContainsKey(active_db) Then
@@ -2044,14 +2044,14 @@ Partial Public Module Revit
                 If Not has_bts_classified Then
                     ' Matches the DisableRegrow made before the circuits were added. After the
                     ' rebuild, connections are reset for each child that the layout contains.
-                    .EnableRegrow(xx_teemp_1)
+                    .EnableRegrow(regrowToken)
                     .Regrow()
                     For Each x2 As element In active_db.Nodes
                         Dim ex1 = CType(x2.ExtendedTag, CircuitOM)
-                        Dim k7 = CType(active_db.ExtendedTag, LayoutOM)._index_of(ex1)
-                        If k7 >= 0 Then
+                        Dim circuitIndex = CType(active_db.ExtendedTag, LayoutOM)._index_of(ex1)
+                        If circuitIndex >= 0 Then
 
-                            ._reset_connections_from_index(CUInt(k7))
+                            ._reset_connections_from_index(CUInt(circuitIndex))
                         End If
                     Next
 
