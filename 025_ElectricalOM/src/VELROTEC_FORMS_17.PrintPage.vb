@@ -293,12 +293,12 @@ Partial Public Class VELROTEC_FORMS_17
                                     ' it measures no wider than 170 units. Width grows close to
                                     ' linearly with size, so text measuring 200 at 8 pt fits at
                                     ' 6.5 pt (about 162).
-                                    Dim kafka As Single = 8
+                                    Dim descriptionFontSize As Single = 8
                                     GoTo decreasepoint1
 decreaseval1:
-                                    kafka = kafka - 0.5
+                                    descriptionFontSize = descriptionFontSize - 0.5
 decreasepoint1:
-                                    Dim sizeString As SizeF = gr.MeasureString(db000.Description, New Font("Arial", kafka, FontStyle.Bold))
+                                    Dim sizeString As SizeF = gr.MeasureString(db000.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold))
                                     If sizeString.Width > 170 Then
                                         GoTo decreaseval1
                                     End If
@@ -306,11 +306,11 @@ decreasepoint1:
                                     ' three consecutive rows, one per phase. Every other colour
                                     ' takes one row.
                                     If db000.Color = Drawing.Color.White Then
-                                        gr.DrawString(db000.Description, New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (counterSpare) * xl)
-                                        gr.DrawString(db000.Description, New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (counterSpare + 1) * xl)
-                                        gr.DrawString(db000.Description, New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (counterSpare + 2) * xl)
+                                        gr.DrawString(db000.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (counterSpare) * xl)
+                                        gr.DrawString(db000.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (counterSpare + 1) * xl)
+                                        gr.DrawString(db000.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (counterSpare + 2) * xl)
                                     Else
-                                        gr.DrawString(db000.Description, New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (counterSpare) * xl)
+                                        gr.DrawString(db000.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (counterSpare) * xl)
                                     End If
 
                                 ElseIf i = 109 Then
@@ -622,25 +622,25 @@ decreasepoint1:
                         gr.DrawString(.Inn_VELROTEC, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Label35.Left, Label35.Top)
 
                         '--Label24--
-                        Dim df999 As String = ""
+                        Dim phaseText As String = ""
                         ' As for the first board, a kind "102" switchboard uses
                         ' TxVoltsPhaseEffective with line-to-line = phase × √3, rounded: 230 V
                         ' gives 398 V.
                         If db999.isSwitchboard And db999.kind = "102" Then
                             If .type = 3 Then
-                                df999 = "Φάση " & Math.Round(db999.TxVoltsPhaseEffective * Math.Sqrt(3)) & "V, Ν " & db999.TxVoltsPhaseEffective() & "V"
+                                phaseText = "Φάση " & Math.Round(db999.TxVoltsPhaseEffective * Math.Sqrt(3)) & "V, Ν " & db999.TxVoltsPhaseEffective() & "V"
                             Else
-                                df999 = "Φάση και Ν " & db999.TxVoltsPhaseEffective & "V"
+                                phaseText = "Φάση και Ν " & db999.TxVoltsPhaseEffective & "V"
                             End If
                         Else
                             If .type = 3 Then
-                                df999 = "Φάση " & getVolts(db999, 3, False) & "V, Ν " & getVolts(db999, 1, False) & "V"
+                                phaseText = "Φάση " & getVolts(db999, 3, False) & "V, Ν " & getVolts(db999, 1, False) & "V"
                             Else
-                                df999 = "Φάση και Ν " & getVolts(db999, 1, False) & "V"
+                                phaseText = "Φάση και Ν " & getVolts(db999, 1, False) & "V"
                             End If
                         End If
 
-                        gr.DrawString(df999, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Label24.Left, Label24.Top)
+                        gr.DrawString(phaseText, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Label24.Left, Label24.Top)
 
 
                         '--Label23--
@@ -651,11 +651,11 @@ decreasepoint1:
 
                         '--kind--
                         If .type = 3 Then
-                            df999 = "Τριφασική και Ν"
+                            phaseText = "Τριφασική και Ν"
                         Else
-                            df999 = "Μονοφασική και Ν"
+                            phaseText = "Μονοφασική και Ν"
                         End If
-                        gr.DrawString(df999, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Label36.Left, Label36.Top)
+                        gr.DrawString(phaseText, New Font("Arial", 8, FontStyle.Bold), Brushes.Black, Label36.Left, Label36.Top)
 
                         If TextBoxOtherCable.Text.Length > 0 Then
                             gr.DrawString(TextBoxOtherCable.Text, New Font("Arial", 7, FontStyle.Bold), Brushes.Black, Label52.Location.X, Label52.Location.Y)
@@ -791,12 +791,12 @@ startold:
                                             ' As in the other schedule, the font starts at 8 pt
                                             ' and drops 0.5 pt at a time until the description is
                                             ' at most 170 units wide.
-                                            Dim kafka As Single = 8
+                                            Dim descriptionFontSize As Single = 8
                                             GoTo decreasepoint2
 decreaseval2:
-                                            kafka = kafka - 0.5
+                                            descriptionFontSize = descriptionFontSize - 0.5
 decreasepoint2:
-                                            Dim sizeString As SizeF = gr.MeasureString(el.Description, New Font("Arial", kafka, FontStyle.Bold))
+                                            Dim sizeString As SizeF = gr.MeasureString(el.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold))
                                             If sizeString.Width > 170 Then
                                                 GoTo decreaseval2
                                             End If
@@ -806,11 +806,11 @@ decreasepoint2:
                                             ' one-row advance after its fields.
                                             If el.Color = Drawing.Color.White Then
                                                 If el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.FinalCircuit AndAlso DirectCast(el.TypeElement, Data.FinalCircuits.FinalCircuitType).ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.TwoPhase Then
-                                                    gr.DrawString(el.Description, New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
+                                                    gr.DrawString(el.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
                                                 Else
-                                                    gr.DrawString(el.Description, New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
-                                                    gr.DrawString(el.Description, New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (row + 1) * xl)
-                                                    gr.DrawString(el.Description, New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (row + 2) * xl)
+                                                    gr.DrawString(el.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
+                                                    gr.DrawString(el.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (row + 1) * xl)
+                                                    gr.DrawString(el.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (row + 2) * xl)
                                                 End If
                                             Else
                                                 ' A printed spare shows "Κενό" in place of its
@@ -818,10 +818,10 @@ decreasepoint2:
                                                 ' blank.
                                                 If el.Name.StartsWith("Spare") Then
                                                     If printSpare(el) = True Then
-                                                        gr.DrawString("Κενό", New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
+                                                        gr.DrawString("Κενό", New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
                                                     End If
                                                 Else
-                                                    gr.DrawString(el.Description, New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
+                                                    gr.DrawString(el.Description, New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
                                                 End If
                                             End If
 
@@ -835,18 +835,18 @@ decreasepoint2:
                                                     ' position 2 with "L1, L3" gives "2/L1L3". The font
                                                     ' shrinks from 8 pt until the label is at most 40
                                                     ' units wide.
-                                                    Dim kafka As Single = 8
+                                                    Dim descriptionFontSize As Single = 8
                                                     Dim ss As String = Ceiling(phase - 0.1) & "/" & el.TwoPhaseType.Replace(",", "").Replace(" ", "")
                                                     Dim sizeString As SizeF
                                                     GoTo measurepointx1
 decreasepointx1:
-                                                    kafka = kafka - 0.5
+                                                    descriptionFontSize = descriptionFontSize - 0.5
 measurepointx1:
-                                                    sizeString = gr.MeasureString(ss, New Font("Arial", kafka, FontStyle.Bold))
+                                                    sizeString = gr.MeasureString(ss, New Font("Arial", descriptionFontSize, FontStyle.Bold))
                                                     If sizeString.Width > 40 Then
                                                         GoTo decreasepointx1
                                                     End If
-                                                    gr.DrawString(ss, New Font("Arial", kafka, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
+                                                    gr.DrawString(ss, New Font("Arial", descriptionFontSize, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
                                                 Else
                                                     gr.DrawString(Ceiling(phase - 0.1) & "/L1", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, left, top + (row) * xl)
                                                     gr.DrawString(Ceiling(phase - 0.1) & "/L2", New Font("Arial", 8, FontStyle.Bold), Brushes.Black, left, top + (row + 1) * xl)
