@@ -152,17 +152,17 @@ Partial Public Class main
     End Function
 
     Private Shared Function RCDtypeCoordinates(rcd_t As String, rcd_up As String) As Boolean
-        Dim test As Boolean
+        Dim coordinated As Boolean
         If rcd_t Is Nothing OrElse rcd_up Is Nothing Then
-            test = True
+            coordinated = True
         ElseIf rcd_t = "A" OrElse rcd_t = "F" OrElse rcd_t = "B" OrElse rcd_t = "B+" OrElse rcd_t = "HP" Then
-            test = RCDtypeRank(rcd_up) >= RCDtypeRank(rcd_t)
+            coordinated = RCDtypeRank(rcd_up) >= RCDtypeRank(rcd_t)
         Else
             ' AC, unknown types and a missing type on either side never fail the check.
-            test = True
+            coordinated = True
         End If
 
-        Return test
+        Return coordinated
     End Function
 
 
