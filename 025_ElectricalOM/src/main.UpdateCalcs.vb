@@ -977,19 +977,19 @@ Partial Public Class main
                     Try
                         ' The check runs only with an active supply, and the failing step numbers
                         ' are shown in the comment text.
-                        Dim fff As List(Of Integer) = If(ActiveSupply Is Nothing, Nothing, CumulativeInrushCheck.CumulativeInrushFailingSteps(ActiveSupply))
-                        If Not fff Is Nothing AndAlso fff.Count > 0 Then
+                        Dim failingInrushSteps As List(Of Integer) = If(ActiveSupply Is Nothing, Nothing, CumulativeInrushCheck.CumulativeInrushFailingSteps(ActiveSupply))
+                        If Not failingInrushSteps Is Nothing AndAlso failingInrushSteps.Count > 0 Then
                             If lang = "_en" Then
                                 CurrSupply.CalculationWarnings("element").add(CurrSupply)
                                 CurrSupply.CalculationWarnings("elementDescription").add(CurrSupply.Text)
-                                CurrSupply.CalculationWarnings("comment").add("DNO device: cumulative inrush current (" & CumulativeInrushCheck.InrushStepsText(fff) & ")")
+                                CurrSupply.CalculationWarnings("comment").add("DNO device: cumulative inrush current (" & CumulativeInrushCheck.InrushStepsText(failingInrushSteps) & ")")
                                 CurrSupply.CalculationWarnings("commendation").add("Inadvertent operation of the protective device from the supplier (DNO) may occur, caused by the cumulative inrush current of the circuits the supply feeds")
                                 CurrSupply.CalculationWarnings("type").add(ImportantErrorTxt)
                                 CType(CurrSupply, Tree.TreeNode).HasImportantWarning = True
                             Else
                                 CurrSupply.CalculationWarnings("element").add(CurrSupply)
                                 CurrSupply.CalculationWarnings("elementDescription").add(CurrSupply.Text)
-                                CurrSupply.CalculationWarnings("comment").add("Συσκευή παροχέα: αθροιστικό ρεύμα εκκίνησης (" & CumulativeInrushCheck.InrushStepsText(fff) & ")")
+                                CurrSupply.CalculationWarnings("comment").add("Συσκευή παροχέα: αθροιστικό ρεύμα εκκίνησης (" & CumulativeInrushCheck.InrushStepsText(failingInrushSteps) & ")")
                                 CurrSupply.CalculationWarnings("commendation").add("Η συσκευή προστασίας του παροχέα ενδέχεται να λειτουργήσει λόγω του αθροιστικού ρεύματος εκκίνησης των κυκλωμάτων της παροχής")
                                 CurrSupply.CalculationWarnings("type").add(ImportantErrorTxt)
                                 CType(CurrSupply, Tree.TreeNode).HasImportantWarning = True
