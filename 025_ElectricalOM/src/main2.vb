@@ -264,9 +264,9 @@ Partial Public Class main
                     el.type = 3
                     el.Color = Color.White
                 End If
-                ' Makes the tree edit a single "Insert SPD" undo step. zz must reach EndUndo
+                ' Makes the tree edit a single "Insert SPD" undo step. spdUndoGroup must reach EndUndo
                 ' after the last node change.
-                Dim zz As Integer = BeginUndo("Insert SPD", True, False)
+                Dim spdUndoGroup As Integer = BeginUndo("Insert SPD", True, False)
                 Dim dbedit As db = Nothing
 
                 If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare Then
@@ -299,7 +299,7 @@ Partial Public Class main
                         TreeView1.SelectedNode.Nodes.Insert(idx0, el)
                     End If
                 End If
-                EndUndo(zz)
+                EndUndo(spdUndoGroup)
 
                 TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
 
@@ -394,7 +394,7 @@ Partial Public Class main
                 Dim prevNode = TreeView1.SelectedNode
                 el.TimeAmperesCurve = New TimeAmparesCurve(el.DeviceInSC, el.DeviceSettings, el.DC_Ikm, el.getParallelProtectionWithDerating, False, 1, el, False, False, False)
 
-                Dim zz As Integer = BeginUndo("Insert SPD", True, False)
+                Dim spdUndoGroup As Integer = BeginUndo("Insert SPD", True, False)
                 Dim dbedit As db = Nothing
 
                 If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare Then
@@ -417,7 +417,7 @@ Partial Public Class main
                     End If
                 End If
                 _schematics_control.ActiveDoc.Redraw(True)
-                EndUndo(zz)
+                EndUndo(spdUndoGroup)
 
                 TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
                 element.SetNodeText(el, True, Nothing, True)
