@@ -106,21 +106,21 @@ Partial Public Class main
             If n.TreeNodeType = TreeNode.EnumTreeNodeType.db OrElse n.TreeNodeType = TreeNode.EnumTreeNodeType.element OrElse n.TreeNodeType = TreeNode.EnumTreeNodeType.spare Then
                 i += 1
 
-                Dim ee As element = copy_any(n, True, True)
-                ee.parentTypeForSplitDB = SPLITDB.type
-                ee.isFromSplit = True
-                ee.isFirstFromSplit = is_first
-                ee.FromSplitDBParentText = SPLITDB.Description
-                ee.FromSplitDBParentTextDirectionLeft = DyrectionLeft
+                Dim splitCopy As element = copy_any(n, True, True)
+                splitCopy.parentTypeForSplitDB = SPLITDB.type
+                splitCopy.isFromSplit = True
+                splitCopy.isFirstFromSplit = is_first
+                splitCopy.FromSplitDBParentText = SPLITDB.Description
+                splitCopy.FromSplitDBParentTextDirectionLeft = DyrectionLeft
                 ' A copy is marked last only when it comes from the final child node. If that node
                 ' is of another type, no copy in this split board is flagged as last.
                 If SPLITDB.Nodes.Item(SPLITDB.Nodes.Count - 1) Is n Then
-                    ee.isLastFromSplit = True
+                    splitCopy.isLastFromSplit = True
                 Else
-                    ee.isLastFromSplit = False
+                    splitCopy.isLastFromSplit = False
                 End If
                 is_first = False
-                list.Add(ee)
+                list.Add(splitCopy)
             End If
         Next
         'now check for db's inside SPLITDB

@@ -347,8 +347,8 @@ Partial Public Class main
                     updatecalcs(False)
                     ' Two left-button clicks, so the node handler treats this as a double click on
                     ' the switchboard.
-                    Dim ee As New TreeNodeMouseClickEventArgs(sw_atom.TreeNode, MouseButtons.Left, 2, 0, 0)
-                    TreeView1_NodeMouseDoubleClick(sw_atom.TreeNode, ee)
+                    Dim doubleClickArgs As New TreeNodeMouseClickEventArgs(sw_atom.TreeNode, MouseButtons.Left, 2, 0, 0)
+                    TreeView1_NodeMouseDoubleClick(sw_atom.TreeNode, doubleClickArgs)
                     _schematics_control._ptr_root.EnableRedraw(gid, True)
                     Exit Function
                 ElseIf fed_atom IsNot Nothing Then

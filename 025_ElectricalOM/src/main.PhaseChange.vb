@@ -34,14 +34,14 @@ Partial Public Class main
     End Sub
 
     Private Sub DefaultPDManufacturersToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DefaultPDManufacturersToolStripMenuItem.Click
-        Dim ee As New DefaultPDManufacturerEditor
-        ee._main = Me
-        Dim a = ee.ShowDialog(Me)
+        Dim manufacturerEditor As New DefaultPDManufacturerEditor
+        manufacturerEditor._main = Me
+        Dim a = manufacturerEditor.ShowDialog(Me)
         If a = DialogResult.OK Then
             updatecalcs(False)
         End If
-        ee._main = Nothing
-        ee.Dispose()
+        manufacturerEditor._main = Nothing
+        manufacturerEditor.Dispose()
     End Sub
 
 
