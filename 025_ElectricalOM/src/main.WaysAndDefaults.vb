@@ -20,20 +20,20 @@ Partial Public Class main
         Dim _guid As Guid = Guid.Empty
         Dim redraw As Boolean
         Dim OM As PelmeRa.Primitives.CircuitOM
-        Dim temp, new_ways As Integer
+        Dim current_ways, new_ways As Integer
         Dim undo_index As Integer
         ' Ways are counted in single-phase slots. For example, a three-phase board (type 3) going
-        ' from 12 to 14 ways gives temp 36 and new_ways 42, so six spares are added.
-        temp = (db.ways_value * db.type)
+        ' from 12 to 14 ways gives current_ways 36 and new_ways 42, so six spares are added.
+        current_ways = (db.ways_value * db.type)
         new_ways = (new_ways_value * db.type)
 
         Dim result As DialogResult = -1
         Dim previous_ways_value As Integer = db.ways_value
-        If new_ways < temp Then
+        If new_ways < current_ways Then
             'Remove selected nodes and fix...
-            If CType(db.Tag, PelmeRa.Primitives.GroupOM)._has_switchboard_in_range(new_ways, temp) Then
+            If CType(db.Tag, PelmeRa.Primitives.GroupOM)._has_switchboard_in_range(new_ways, current_ways) Then
                 MessageBox.Show("Multi supplied equipment must be removed before decreasing the number of ways.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
-                new_ways = temp
+                new_ways = current_ways
                 TreeView1.Select()
                 Cursor = Cursors.Default
                 TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
@@ -70,7 +70,7 @@ Partial Public Class main
                         is_save()
                     End If
                 Else
-                    new_ways = temp
+                    new_ways = current_ways
                     TreeView1.Select()
                     Cursor = Cursors.Default
                     TreeView1.ZoomToNodeAllow = ToolStripButtonFollowSelection.Checked
@@ -105,8 +105,8 @@ Partial Public Class main
         If db.type = 1 Then __color = db._color
         If redraw Then
             TreeView1.BeginUpdate()
-            ' When decreasing, temp is larger than new_ways, so this loop adds nothing.
-            For i As Integer = temp To new_ways - 1
+            ' When decreasing, current_ways is larger than new_ways, so this loop adds nothing.
+            For i As Integer = current_ways To new_ways - 1
                 Dim spare As New spare With {
                     .DC = db.DC,
                     .CTE = db.CTE,
@@ -158,16 +158,16 @@ Partial Public Class main
     Friend Function IncreaseWays(db As db, Ways As Integer)
 #Enable Warning IDE1006 ' Naming Styles
         Dim result As Integer = 0
-        Dim temp As Integer
+        Dim current_ways As Integer
         Dim new_ways As Integer
-        temp = (db.ways_value * db.type)
+        current_ways = (db.ways_value * db.type)
         new_ways = (Ways * db.type)
 
         ' Only the current way count is checked. The function returns 0 on every path.
         If db.ways_value > 48 Then Return 0
         db.ways_value = Ways
         Dim k As Integer = 0
-        For i As Integer = temp To new_ways - 1
+        For i As Integer = current_ways To new_ways - 1
             Dim spare As New spare
             spare.type = 1
             spare.DC = db.DC
