@@ -242,10 +242,10 @@ Partial Public Class main
                 updatecalcs(False)
                 SkipTreeSelect = False
                 Me.TreeView1.UnderMultiSelectOperation = False
-                Dim value As Boolean = Me.TreeView1.ZoomToNodeAllow
+                Dim savedZoomToNodeAllow As Boolean = Me.TreeView1.ZoomToNodeAllow
                 Me.TreeView1.ZoomToNodeAllow = False
                 Me.TreeView1.SelectedNode = node
-                Me.TreeView1.ZoomToNodeAllow = value
+                Me.TreeView1.ZoomToNodeAllow = savedZoomToNodeAllow
                 is_save()
 
                 If b Then
