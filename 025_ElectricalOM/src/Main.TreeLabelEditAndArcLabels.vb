@@ -422,7 +422,7 @@ Partial Public Class main
                 ' rebuilt below from PlanPrefix.
                 e.CancelEdit = True
 
-                Dim myParts As String() = e.Label.Split(CType("-", String))
+                Dim myParts As String() = e.Label.Split("-")
                 Dim newLabelNumberValue As String = e.Label
 
                 If myParts.Length > 1 Then
