@@ -78,12 +78,12 @@ Partial Public Class ReportFromExcel
                 For b = 0 To RngUsed.ColumnCount - 1
                     Dim currentCell As Cell = RngUsed(a, b)
                     If currentCell.Value.ToString.StartsWith("&c") AndAlso Not currentCell.HasFormula Then
-                        Dim obj(3) As Object
-                        obj(0) = a
-                        obj(1) = b
-                        obj(2) = currentCell.Value.ToString
-                        obj(3) = currentCell
-                        listObject.Add(obj)
+                        Dim markerEntry(3) As Object
+                        markerEntry(0) = a
+                        markerEntry(1) = b
+                        markerEntry(2) = currentCell.Value.ToString
+                        markerEntry(3) = currentCell
+                        listObject.Add(markerEntry)
                     End If
                 Next
             Next
@@ -103,8 +103,8 @@ Partial Public Class ReportFromExcel
                 Else
                     BackColor = BackColorOdd
                 End If
-                For Each obj As Object() In listObject
-                    Dim currentCell As Cell = obj(3)
+                For Each markerEntry As Object() In listObject
+                    Dim currentCell As Cell = markerEntry(3)
                     Dim ColumnStr As String = WsAct.Columns(currentCell.ColumnIndex).Heading
                     ' Row headings are 1-based. A marker at row index 4 (heading "5") in column C,
                     ' for the third element (offset 2), writes to "C7".
@@ -113,7 +113,7 @@ Partial Public Class ReportFromExcel
                     Global_rowIndex = currentCell.RowIndex + Global_InserIndex
 
                     Dim str As String = ""
-                    str = mapValueEqTag(obj(2), _element, "")
+                    str = mapValueEqTag(markerEntry(2), _element, "")
                     CellModify.Value = str
                     CellModify.FillColor = BackColor
                 Next
@@ -173,12 +173,12 @@ Partial Public Class ReportFromExcel
             For b = 0 To RngUsedCover.ColumnCount - 1
                 Dim currentCell As Cell = RngUsedCover(a, b)
                 If currentCell.Value.ToString.StartsWith("&c") AndAlso Not currentCell.HasFormula Then
-                    Dim obj(3) As Object
-                    obj(0) = a
-                    obj(1) = b
-                    obj(2) = currentCell.Value.ToString
-                    obj(3) = currentCell
-                    listObjectCover.Add(obj)
+                    Dim markerEntry(3) As Object
+                    markerEntry(0) = a
+                    markerEntry(1) = b
+                    markerEntry(2) = currentCell.Value.ToString
+                    markerEntry(3) = currentCell
+                    listObjectCover.Add(markerEntry)
                 End If
             Next
         Next
@@ -204,14 +204,14 @@ Partial Public Class ReportFromExcel
         For Each revision As Object In OBJ_LISTREVISIONS
             indexCover += 1
             indexRevision += 1
-            For Each obj As Object() In listObjectCover
-                Dim currentCell As Cell = obj(3)
+            For Each markerEntry As Object() In listObjectCover
+                Dim currentCell As Cell = markerEntry(3)
 
                 ' Each revision writes one row further down, starting at the marker's own row.
-                Dim CellModify As DevExpress.Spreadsheet.Cell = RngUsedCover(obj(0) + Global_InserIndexCover, obj(1))
+                Dim CellModify As DevExpress.Spreadsheet.Cell = RngUsedCover(markerEntry(0) + Global_InserIndexCover, markerEntry(1))
                 Global_rowIndexCover = CellModify.RowIndex
                 Dim str As String = ""
-                str = mapValueCover(_main, obj(2), ExcelTemplateType, revision, indexCover)
+                str = mapValueCover(_main, markerEntry(2), ExcelTemplateType, revision, indexCover)
                 CellModify.Value = str
 
                 ' Each revision row takes its style from the original marker cell, not from the
