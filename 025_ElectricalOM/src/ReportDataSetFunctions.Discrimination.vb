@@ -933,7 +933,7 @@ Partial Module ReportDataSetFunctions
                                 If Not ctl_obj.SPD OrElse main.Options.CheckBoxSPDSelectivity.Checked Then
                                     ' hasData is set only after the inactive and excluded checks,
                                     ' so elements filtered here do not count.
-                                    If Not ctl_obj.SkipSelectivityReport(main.ProjectData.ExcludeExisting) AndAlso CType(ctl_obj, element).IsActive Then
+                                    If Not ctl_obj.SkipSelectivityReport(main.ProjectData.ExcludeExisting) AndAlso ctl_obj.IsActive Then
 
                                         hasData = True
 
@@ -1048,16 +1048,16 @@ Partial Module ReportDataSetFunctions
                                                 DeviceSettings_down = Nothing
                                             Else
                                                 DiscrRow.DeviceIDDown = ctl_obj.PDID
-                                                DiscrRow.DownstreamManufacturer = CType(ctl_obj, element).DeviceInSC.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name
-                                                DiscrRow.DownstreamType = CType(ctl_obj, element).DeviceInSC.DeviceFamelyParent.DeviceType.Name
-                                                DiscrRow.DownstreamFamely = CType(ctl_obj, element).DeviceInSC.DeviceFamelyParent.Name
+                                                DiscrRow.DownstreamManufacturer = ctl_obj.DeviceInSC.DeviceFamelyParent.DeviceType.DeviceFamelyManufacure.Name
+                                                DiscrRow.DownstreamType = ctl_obj.DeviceInSC.DeviceFamelyParent.DeviceType.Name
+                                                DiscrRow.DownstreamFamely = ctl_obj.DeviceInSC.DeviceFamelyParent.Name
 
-                                                DiscrRow.ResultTextEnergy = CType(ctl_obj, element).DiscriminationEnergyTxt
-                                                DiscrRow.ResultTextOvercurrent = CType(ctl_obj, element).DiscriminationOvercurrentTxt
-                                                DiscrRow.ResultTextEarthFault = CType(ctl_obj, element).DiscriminationEarthTxt
+                                                DiscrRow.ResultTextEnergy = ctl_obj.DiscriminationEnergyTxt
+                                                DiscrRow.ResultTextOvercurrent = ctl_obj.DiscriminationOvercurrentTxt
+                                                DiscrRow.ResultTextEarthFault = ctl_obj.DiscriminationEarthTxt
 
-                                                DeviceInSC_down = CType(ctl_obj, element).DeviceInSC
-                                                DeviceSettings_down = CType(ctl_obj, element)._DeviceSettings
+                                                DeviceInSC_down = ctl_obj.DeviceInSC
+                                                DeviceSettings_down = ctl_obj._DeviceSettings
                                             End If
                                         End If
 
@@ -1129,7 +1129,7 @@ Partial Module ReportDataSetFunctions
                                             End If
                                         Else
                                             If ctl_obj.ParallelProtection > 1 Then
-                                                prot_paral_down = CType(ctl_obj, element).ParallelProtection & "x"
+                                                prot_paral_down = ctl_obj.ParallelProtection & "x"
                                             End If
                                         End If
 
@@ -1159,9 +1159,9 @@ Partial Module ReportDataSetFunctions
                                             If isIncomerUS Then
                                                 DiscrRow.DownstreamRating = "-"
                                             Else
-                                                DiscrRow.DownstreamRating = "In (A): " & prot_paral_down & CType(ctl_obj, element).DeviceInSC.RatingForReport(ctl_obj.DeviceSettings)
-                                                If CType(ctl_obj, element).DeviceInSC.IsAdjustable Then
-                                                    DiscrRow.DownstreamRating = DiscrRow.DownstreamRating & " (Set to " & CType(ctl_obj, element).DeviceInSC.getIr(ctl_obj.DeviceSettings) & "A)"
+                                                DiscrRow.DownstreamRating = "In (A): " & prot_paral_down & ctl_obj.DeviceInSC.RatingForReport(ctl_obj.DeviceSettings)
+                                                If ctl_obj.DeviceInSC.IsAdjustable Then
+                                                    DiscrRow.DownstreamRating = DiscrRow.DownstreamRating & " (Set to " & ctl_obj.DeviceInSC.getIr(ctl_obj.DeviceSettings) & "A)"
                                                 End If
                                             End If
                                         End If
@@ -1170,7 +1170,7 @@ Partial Module ReportDataSetFunctions
                                         ' The element's own RCD wins. Incomer earth protection is
                                         ' used only for boards compared through their incomer.
                                         If ctl_obj.use_rcd Then
-                                            DiscrRow.DownstreamRCD = CType(ctl_obj, element).getUseRCDDescription(True, True)
+                                            DiscrRow.DownstreamRCD = ctl_obj.getUseRCDDescription(True, True)
                                         ElseIf up_is_incomer_dev AndAlso CType(ctl_obj, db).useIncomerEarth Then
                                             DiscrRow.DownstreamRCD = CType(ctl_obj, db).getUseIncomerRCDDescription(True)
                                         Else
@@ -1215,8 +1215,8 @@ Partial Module ReportDataSetFunctions
                                                 DiscrRow.DownstreamSettings = settings
                                             End If
                                         Else
-                                            If Not isIncomerUS AndAlso CType(ctl_obj, element).DeviceInSC.HasSettings AndAlso CType(ctl_obj, element).DeviceSettings.Count > 0 Then
-                                                Dim settings As String = DeviceIn.getSettingsString(CType(ctl_obj, element).DeviceSettings, False, True, GetShortCurcuit, GetOverCurrent)
+                                            If Not isIncomerUS AndAlso ctl_obj.DeviceInSC.HasSettings AndAlso ctl_obj.DeviceSettings.Count > 0 Then
+                                                Dim settings As String = DeviceIn.getSettingsString(ctl_obj.DeviceSettings, False, True, GetShortCurcuit, GetOverCurrent)
                                                 DiscrRow.DownstreamSettings = settings
                                             End If
                                         End If
@@ -1233,11 +1233,11 @@ Partial Module ReportDataSetFunctions
                                         ' motor-starter boards, the overload text replaces the
                                         ' settings entirely. Example: a 12 A setting gives
                                         ' "O/L:12A" followed by the class text.
-                                        If CType(ctl_obj, element).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element Then
-                                            If CType(ctl_obj, element).TypeElement.IsMotor Then
-                                                DiscrRow.DownstreamSettings = (If(DiscrRow.DownstreamSettings = "-", "", DiscrRow.DownstreamSettings) & "O/L:" & CType(ctl_obj, element).MotorStarterRating & "A" & getOverloadRelayClassString.Invoke(CType(ctl_obj, element).MotorOverloadClass))
+                                        If ctl_obj.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element Then
+                                            If ctl_obj.TypeElement.IsMotor Then
+                                                DiscrRow.DownstreamSettings = (If(DiscrRow.DownstreamSettings = "-", "", DiscrRow.DownstreamSettings) & "O/L:" & ctl_obj.MotorStarterRating & "A" & getOverloadRelayClassString.Invoke(ctl_obj.MotorOverloadClass))
                                             End If
-                                        ElseIf CType(ctl_obj, element).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(ctl_obj, db).IsMotorStarter Then
+                                        ElseIf ctl_obj.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(ctl_obj, db).IsMotorStarter Then
                                             DiscrRow.DownstreamSettings = ("O/L:" & CType(ctl_obj, db).MotorStarterOverload & "A" & getOverloadRelayClassString.Invoke(CType(ctl_obj, db).MotorStarterOverloadClass))
                                         End If
                                         '#Will skip if main is board and actualparent incomer
