@@ -358,7 +358,7 @@ Partial Module ReportDataSetFunctions
                                 ' A motor gets its overload rating placed above the settings. A
                                 ' motor starter's settings text is replaced by the overload rating
                                 ' alone.
-                                If circ.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.MOTOR AndAlso TryCast(circ, element).TypeElement.IsMotor Then
+                                If circ.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.MOTOR AndAlso circ.TypeElement.IsMotor Then
                                     rowt.Settings = "O/L:" & circ.MotorStarterRating & "A" & vbCrLf & rowt.Settings
                                 ElseIf circ.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.MOTOR_STARTER AndAlso TryCast(circ, db).IsMotorStarter Then
                                     rowt.Settings = "O/L:" & TryCast(circ, db).MotorStarterOverload & "A"
@@ -368,7 +368,7 @@ Partial Module ReportDataSetFunctions
                                 ' replaces "N/A" in Settings, but DeviceIr stays "N/A".
                                 rowt.Settings = "N/A"
                                 rowt.DeviceIr = "N/A"
-                                If circ.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.MOTOR AndAlso TryCast(circ, element).TypeElement.IsMotor Then
+                                If circ.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.MOTOR AndAlso circ.TypeElement.IsMotor Then
                                     rowt.Settings = "O/L:" & circ.MotorStarterRating & "A"
                                 ElseIf circ.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.MOTOR_STARTER AndAlso TryCast(circ, db).IsMotorStarter Then
                                     rowt.Settings = "O/L:" & TryCast(circ, db).MotorStarterOverload & "A"

@@ -446,7 +446,7 @@ label1:
                 Dim ib_multiply_factor As Double = 1
 
                 If GlobalData.CoreRegulation = GlobalData.EnumCoreRegulation.NORTH_AMERICA_NEC Then
-                    If CType(e, element).NECContLoad Then
+                    If e.NECContLoad Then
                         ib_multiply_factor = 1.25
                     End If
 

@@ -294,7 +294,7 @@ Partial Module ReportDataSetFunctions
                         draw1.Reference = If(el.Parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db, "", "[" & .WaysPosition & "] ") & .DescriptionWithPrefix
                     End With
                 Else
-                    draw1.Reference = CType(el, Tree.TreeNode).Text
+                    draw1.Reference = el.Text
                 End If
 
                 ' The suffix comes from the calculation's own scope, not the scope argument.

@@ -301,8 +301,8 @@ SetWaysPosition:
                     row_element.color = main.UserL3Txt
                 ElseIf Xelement.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.MCB Then
                     row_element.color = main.UserL1L2L3Txt
-                ElseIf DirectCast(Xelement, element).TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Two Then
-                    row_element.color = DirectCast(Xelement, element).TwoPhaseType
+                ElseIf Xelement.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Two Then
+                    row_element.color = Xelement.TwoPhaseType
                 Else
                     row_element.color = main.UserL1L2L3Txt
                 End If
