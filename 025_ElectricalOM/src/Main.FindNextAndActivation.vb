@@ -78,14 +78,14 @@ Partial Public Class main
                 If Not TreeView1.ExtendedTag = "" Then
                     Dim exist As Boolean = False
                     For Each s As ElectricalOMCommon.Tree.TreeNode In TreeView1.Nodes
-                        If TreeView1.ExtendedTag = CType(s, TreeNode).Name Then
+                        If TreeView1.ExtendedTag = s.Name Then
                             ' Only undo/redo moves the selection back to the restored supply.
                             If UndoRedoFlaf Then
                                 TreeView1.SelectedNode = s
                             End If
                             exist = True
                             ActiveSupply = s
-                            TreeView1.ExtendedTag = CType(s, TreeNode).Name
+                            TreeView1.ExtendedTag = s.Name
                             ' While FromOpen is set, a matched supply leaves the status strip as
                             ' it is. The fallback branches below always update it.
                             If Not FromOpen Then UpdateStatusStrip()

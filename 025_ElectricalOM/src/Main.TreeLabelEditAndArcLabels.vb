@@ -265,10 +265,10 @@ Partial Public Class main
                         ' Under a motor starter, the copy's _kind is set from its new type after
                         ' the phase change.
                         If pd.IsMotorStarter Then
-                            If CType(cd, element).type = 1 Then
-                                CType(cd, element)._kind = "16"
+                            If cd.type = 1 Then
+                                cd._kind = "16"
                             Else
-                                CType(cd, element)._kind = "0"
+                                cd._kind = "0"
                             End If
                         End If
                     End If
@@ -326,7 +326,7 @@ Partial Public Class main
 
 
                     If cd.Nodes.Count > 0 AndAlso cd.MainDb IsNot Nothing Then
-                        _db_phase_change(CType(cd, supply), cd.Nodes(0), old_phase, False, False, Nothing)
+                        _db_phase_change(cd, cd.Nodes(0), old_phase, False, False, Nothing)
                         _do_phase_change_events(cd.Nodes(0))
                         _activate_for_undo(cd.Nodes(0))
                     End If
