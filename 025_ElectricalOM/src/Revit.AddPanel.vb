@@ -360,11 +360,11 @@ Partial Public Module Revit
                     End If
                 Else
                     'check new way
-                    Dim hhh As Boolean = IsRvtBTSSection(x)
+                    Dim is_bts_section As Boolean = IsRvtBTSSection(x)
 
                     ' A changed EOM kind on something that is not a busbar section discards the
                     ' old board and starts a new one.
-                    If Not hhh AndAlso exists_db_1.Rvt_EOM_Kind <> rvt_kind Then
+                    If Not is_bts_section AndAlso exists_db_1.Rvt_EOM_Kind <> rvt_kind Then
                         exists_db_1.Remove()
                         is_split_panel = True
                         active_db = New db
@@ -372,7 +372,7 @@ Partial Public Module Revit
                         CType(parent, db).RVT_ForceReplace = True
                         SetPanelKind(x, active_db)
 
-                    ElseIf Not hhh AndAlso Not exists_db_1.Parent Is Nothing AndAlso TypeOf (parent) Is db AndAlso TypeOf (exists_db_1.Parent) Is db AndAlso
+                    ElseIf Not is_bts_section AndAlso Not exists_db_1.Parent Is Nothing AndAlso TypeOf (parent) Is db AndAlso TypeOf (exists_db_1.Parent) Is db AndAlso
                        CType(parent, db).Rvt_Way = CType(exists_db_1.Parent, db).Rvt_Way AndAlso
                        exists_db_1.Rvt_Way = rvt_way AndAlso
                        Not CType(exists_db_1.Parent, db).RVT_ForceReplace Then
