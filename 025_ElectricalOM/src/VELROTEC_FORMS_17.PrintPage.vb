@@ -601,7 +601,6 @@ decreasepoint1:
                         End If
                     Next
 
-                    Dim kikis As Integer = 0
                     Dim counter As Integer = 7
                     Dim db999 As db = DbsIndexes(ComboBox1.SelectedIndex)
                     With db999
