@@ -21,28 +21,28 @@ Partial Public Class main
         End If
         Dim tt As element = CType(TreeView1.SelectedNode, element)
         Dim ss As element = _MainForm.rvt_paste
-        Dim yess As Boolean = False
+        Dim copyToSubCircuits As Boolean = False
         ' Copying into sub-circuits is offered only when both the source and the target are
         ' circuits.
         If ss.TreeNodeType = element.EnumTreeNodeType.circuit AndAlso tt.TreeNodeType = element.EnumTreeNodeType.circuit Then
-            yess = Windows.Forms.MessageBox.Show("Copy Revit IDs in sub circuit too? Make sure that the circuits in the panel have the same way!", "Message", Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Question, Windows.Forms.MessageBoxDefaultButton.Button1, CType(&H40000, Windows.Forms.MessageBoxOptions)) = Windows.Forms.DialogResult.Yes
+            copyToSubCircuits = Windows.Forms.MessageBox.Show("Copy Revit IDs in sub circuit too? Make sure that the circuits in the panel have the same way!", "Message", Windows.Forms.MessageBoxButtons.YesNo, Windows.Forms.MessageBoxIcon.Question, Windows.Forms.MessageBoxDefaultButton.Button1, CType(&H40000, Windows.Forms.MessageBoxOptions)) = Windows.Forms.DialogResult.Yes
         End If
         tt.Rvt_Key = ss.Rvt_Key
         tt.Rvt_EOM_Kind = ss.Rvt_EOM_Kind
         tt.Rvt_Fam = ss.Rvt_Fam
         tt.Rvt_FI_Id = ss.Rvt_FI_Id
         tt.Rvt_Type = ss.Rvt_Type
-        If yess = True Then
+        If copyToSubCircuits = True Then
             ' Sub-circuits are paired by position, not by ID, so both panels must list their
             ' circuits in the same order. Extra circuits on either side are left unchanged.
             For i = 0 To ss.Nodes.Count - 1
                 If tt.Nodes.Count > i Then
-                    Dim sstt As element = CType(ss.Nodes(i), element)
-                    CType(tt.Nodes(i), element).Rvt_Key = sstt.Rvt_Key
-                    CType(tt.Nodes(i), element).Rvt_EOM_Kind = sstt.Rvt_EOM_Kind
-                    CType(tt.Nodes(i), element).Rvt_Fam = sstt.Rvt_Fam
-                    CType(tt.Nodes(i), element).Rvt_FI_Id = sstt.Rvt_FI_Id
-                    CType(tt.Nodes(i), element).Rvt_Type = sstt.Rvt_Type
+                    Dim sourceSubCircuit As element = CType(ss.Nodes(i), element)
+                    CType(tt.Nodes(i), element).Rvt_Key = sourceSubCircuit.Rvt_Key
+                    CType(tt.Nodes(i), element).Rvt_EOM_Kind = sourceSubCircuit.Rvt_EOM_Kind
+                    CType(tt.Nodes(i), element).Rvt_Fam = sourceSubCircuit.Rvt_Fam
+                    CType(tt.Nodes(i), element).Rvt_FI_Id = sourceSubCircuit.Rvt_FI_Id
+                    CType(tt.Nodes(i), element).Rvt_Type = sourceSubCircuit.Rvt_Type
                 End If
             Next
         End If
