@@ -1651,11 +1651,11 @@ Partial Public Class main
                         redrawDevices = True
                         ' Layout is disabled with a token and re-enabled with the same token after
                         ' the descriptions are regenerated.
-                        Dim nnn As Guid = _schematics_control._ptr_root.DisableLayout
+                        Dim layoutToken As Guid = _schematics_control._ptr_root.DisableLayout
                         For Each nn1 As element In ElementsDescriptionNeedsUpdate
                             nn1.Tag.GeneralDescription()
                         Next
-                        _schematics_control._ptr_root.EnableLayout(nnn)
+                        _schematics_control._ptr_root.EnableLayout(layoutToken)
                     End If
                 Else
                     ' With the network solved, every board in MultiThreadDbs showing Zs, PFC, end
@@ -1663,7 +1663,7 @@ Partial Public Class main
                     ' showing Zs, PFC or end voltage. Without the network, only
                     ' ElementsDescriptionNeedsUpdate is redescribed.
                     redrawDevices = True
-                    Dim nnn As Guid = _schematics_control._ptr_root.DisableLayout
+                    Dim layoutToken As Guid = _schematics_control._ptr_root.DisableLayout
                     For Each nn1 As element In MultiThreadDbs
                         If nn1.ShowZs OrElse nn1.ShowPFC OrElse nn1.ShowLoadEndVolts OrElse nn1.ShowIb OrElse
                         nn1.ShowWatts OrElse nn1.ShowKVA OrElse nn1.ShowPf Then nn1.Tag.GeneralDescription()
@@ -1675,7 +1675,7 @@ Partial Public Class main
                         Next
 
                     Next
-                    _schematics_control._ptr_root.EnableLayout(nnn)
+                    _schematics_control._ptr_root.EnableLayout(layoutToken)
                 End If
 
             End If
