@@ -1328,8 +1328,8 @@ lb2:
                     ' then the local value if it is positive. A non-isolated local earth is
                     ' combined in parallel. For example, 1 Ω with a 1 Ω local earth gives 0.5 Ω.
                     If DB.UseLocalEarthEffective Then
-                        Dim ktemp = DB.LocalRe + DB.LocalRother
-                        Dim kxtemp = DB.LocalXe + DB.LocalXother
+                        Dim localEarthR = DB.LocalRe + DB.LocalRother
+                        Dim localEarthX = DB.LocalXe + DB.LocalXother
 
                         Dim iisolated = False
                         If DB.IsolatedLocalEarthEffective Then
@@ -1344,39 +1344,39 @@ lb2:
                             lc.Xa_tt_e = 0.00001
                         End If
 
-                        If ktemp > 0 Then
+                        If localEarthR > 0 Then
                             If iisolated Then
-                                lc.Re_earth = ktemp
-                                lc.Re_earth_min = ktemp
-                                lc.Re_earth_max = ktemp
-                                lc.Ra_tt_e = ktemp
-                                lc.Ra_tt_e_min = ktemp
+                                lc.Re_earth = localEarthR
+                                lc.Re_earth_min = localEarthR
+                                lc.Re_earth_max = localEarthR
+                                lc.Ra_tt_e = localEarthR
+                                lc.Ra_tt_e_min = localEarthR
                             Else
-                                lc.Re_earth = lc.Re_earth * ktemp / (lc.Re_earth + ktemp)
+                                lc.Re_earth = lc.Re_earth * localEarthR / (lc.Re_earth + localEarthR)
 
-                                lc.Re_earth_min = lc.Re_earth_min * ktemp / (lc.Re_earth_min + ktemp)
+                                lc.Re_earth_min = lc.Re_earth_min * localEarthR / (lc.Re_earth_min + localEarthR)
 
-                                lc.Re_earth_max = lc.Re_earth_max * ktemp / (lc.Re_earth_max + ktemp)
+                                lc.Re_earth_max = lc.Re_earth_max * localEarthR / (lc.Re_earth_max + localEarthR)
 
-                                lc.Ra_tt_e = lc.Ra_tt_e * ktemp / (lc.Ra_tt_e + ktemp)
+                                lc.Ra_tt_e = lc.Ra_tt_e * localEarthR / (lc.Ra_tt_e + localEarthR)
 
-                                lc.Ra_tt_e_min = lc.Ra_tt_e_min * ktemp / (lc.Ra_tt_e_min + ktemp)
+                                lc.Ra_tt_e_min = lc.Ra_tt_e_min * localEarthR / (lc.Ra_tt_e_min + localEarthR)
                             End If
 
 
                         End If
 
-                        If kxtemp > 0 Then
+                        If localEarthX > 0 Then
                             If iisolated Then
 
-                                lc.Xe_earth = kxtemp
-                                lc.Xa_tt_e = kxtemp
+                                lc.Xe_earth = localEarthX
+                                lc.Xa_tt_e = localEarthX
 
 
                             Else
-                                lc.Xe_earth = lc.Xe_earth * kxtemp / (lc.Xe_earth + kxtemp)
+                                lc.Xe_earth = lc.Xe_earth * localEarthX / (lc.Xe_earth + localEarthX)
 
-                                lc.Xa_tt_e = lc.Xa_tt_e * kxtemp / (lc.Xa_tt_e + kxtemp)
+                                lc.Xa_tt_e = lc.Xa_tt_e * localEarthX / (lc.Xa_tt_e + localEarthX)
                             End If
 
                         End If
@@ -1849,15 +1849,15 @@ lb2:
                     End If
 
                     If DB.UseLocalEarthEffective Then
-                        Dim ktemp = DB.LocalRe + DB.LocalRother
-                        Dim kxtemp = DB.LocalXe + DB.LocalXother
+                        Dim localEarthR = DB.LocalRe + DB.LocalRother
+                        Dim localEarthX = DB.LocalXe + DB.LocalXother
                         ' For end loads, the local earth resistance is temperature-adjusted like
                         ' the conductors. For example, dividing by 1.2 and multiplying by 1.2
                         ' leaves it unchanged.
                         Dim cter = 1 + ((DB.NORMAL_TEMP_S1 - 20) * DB.cable_element_temp_factor)
 
-                        ktemp /= cter
-                        ktemp *= earthTempOfSrc
+                        localEarthR /= cter
+                        localEarthR *= earthTempOfSrc
 
                         Dim iisolated = False
                         If DB.IsolatedLocalEarthEffective Then
@@ -1872,38 +1872,38 @@ lb2:
                             lc.Xa_tt_e = 0.00001
                         End If
 
-                        If ktemp > 0 Then
+                        If localEarthR > 0 Then
                             If iisolated Then
-                                lc.Re_earth = ktemp
-                                lc.Re_earth_min = ktemp
-                                lc.Re_earth_max = ktemp
-                                lc.Ra_tt_e = ktemp
-                                lc.Ra_tt_e_min = ktemp
+                                lc.Re_earth = localEarthR
+                                lc.Re_earth_min = localEarthR
+                                lc.Re_earth_max = localEarthR
+                                lc.Ra_tt_e = localEarthR
+                                lc.Ra_tt_e_min = localEarthR
                             Else
-                                lc.Re_earth = lc.Re_earth * ktemp / (lc.Re_earth + ktemp)
+                                lc.Re_earth = lc.Re_earth * localEarthR / (lc.Re_earth + localEarthR)
 
-                                lc.Re_earth_min = lc.Re_earth_min * ktemp / (lc.Re_earth_min + ktemp)
+                                lc.Re_earth_min = lc.Re_earth_min * localEarthR / (lc.Re_earth_min + localEarthR)
 
-                                lc.Re_earth_max = lc.Re_earth_max * ktemp / (lc.Re_earth_max + ktemp)
+                                lc.Re_earth_max = lc.Re_earth_max * localEarthR / (lc.Re_earth_max + localEarthR)
 
-                                lc.Ra_tt_e = lc.Ra_tt_e * ktemp / (lc.Ra_tt_e + ktemp)
+                                lc.Ra_tt_e = lc.Ra_tt_e * localEarthR / (lc.Ra_tt_e + localEarthR)
 
-                                lc.Ra_tt_e_min = lc.Ra_tt_e_min * ktemp / (lc.Ra_tt_e_min + ktemp)
+                                lc.Ra_tt_e_min = lc.Ra_tt_e_min * localEarthR / (lc.Ra_tt_e_min + localEarthR)
                             End If
 
 
                         End If
 
-                        If kxtemp > 0 Then
+                        If localEarthX > 0 Then
                             If iisolated Then
 
-                                lc.Xe_earth = kxtemp
-                                lc.Xa_tt_e = kxtemp
+                                lc.Xe_earth = localEarthX
+                                lc.Xa_tt_e = localEarthX
 
                             Else
-                                lc.Xe_earth = lc.Xe_earth * kxtemp / (lc.Xe_earth + kxtemp)
+                                lc.Xe_earth = lc.Xe_earth * localEarthX / (lc.Xe_earth + localEarthX)
 
-                                lc.Xa_tt_e = lc.Xa_tt_e * kxtemp / (lc.Xa_tt_e + kxtemp)
+                                lc.Xa_tt_e = lc.Xa_tt_e * localEarthX / (lc.Xa_tt_e + localEarthX)
                             End If
 
                         End If
