@@ -349,7 +349,7 @@ Partial Public Class main
                 SkipTreeSelect = True
 
                 TreeView1.BeginUpdate()
-                Dim flag As Integer = BeginUndo("Multi copy final circuit", True, False)
+                Dim copyUndoGroup As Integer = BeginUndo("Multi copy final circuit", True, False)
                 Dim new_node As TreeNode = Nothing
                 If TypeOf t Is spare Then
                     ' Each pass replaces the current spare with a fresh copy at the same index,
@@ -380,7 +380,7 @@ Partial Public Class main
                 End If
                 ' Ways are renumbered once after all inserts, not per copy.
                 parent._FixDBWays(False)
-                EndUndo(flag)
+                EndUndo(copyUndoGroup)
                 _schematics_control._ptr_root.EnableLayout(_all_layers)
                 CType(parent.ExtendedTag, PelmeRa.Primitives.LayoutOM)._RunLayout(True)
                 SkipTreeSelect = False
