@@ -47,9 +47,8 @@ Partial Public Class main
         End If
     End Sub
     Private Function ValitateCopyPowerFactorCorrection(ByVal Db As db) As Boolean
-        Dim flg = True
 
-        Return flg
+        Return True
     End Function
     Private Sub AndKeepToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AndKeepToolStripMenuItem.Click
         Dim _undo_index As Integer  'Automatic INDO HANDLING 11Sep2013
