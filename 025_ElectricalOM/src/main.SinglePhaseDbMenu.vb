@@ -357,7 +357,7 @@ Partial Public Class main
                     FixColorForSwitchBoardInsetion(dbree, root)
                 End If
 
-                If CType(dbree, db).IsTransformerAC AndAlso CType(dbree, db).TransformerCTE Then
+                If dbree.IsTransformerAC AndAlso dbree.TransformerCTE Then
                     ' A new way under an AC transformer with CTE gets 2 poles. Under a type-3
                     ' transformer db the phase follows the color chosen above: Sienna 1, Black 2,
                     ' Gray 3, and anything else 1.
