@@ -63,7 +63,6 @@ Partial Public Class main
             If _replace_keeping_phases(sender, e, True) Then Exit Sub
             Dim old As ElectricalOMCommon.Tree.TreeNode = Nothing
             Dim old_old As ElectricalOMCommon.Tree.TreeNode = Nothing
-            Dim oa_db2 As ElectricalOMCommon.Tree.TreeNode = Nothing
             Dim _element As element
             Dim oa_node1 As ElectricalOMCommon.Tree.TreeNode
 
