@@ -48,7 +48,7 @@ Partial Public Class ReportFromExcel
 
         Dim mspsc_main As SpreadsheetControl = SpreadsheetControl ' principal
 
-        Dim mspsc As Dictionary(Of db, Worksheet) = New Dictionary(Of db, Worksheet)
+        Dim boardWorksheets As Dictionary(Of db, Worksheet) = New Dictionary(Of db, Worksheet)
         Dim workTemp As Worksheet = Nothing
 
         'Folhas a Remover
@@ -115,7 +115,7 @@ Partial Public Class ReportFromExcel
 
         Dim cbl_worksheet As Worksheet = distribution_cable_schedule
         If exportDistributionCableSchedule = False Then
-            cbl_worksheet = mspsc(cb)
+            cbl_worksheet = boardWorksheets(cb)
             datasheetRange = cbl_worksheet.GetUsedRange()
         End If
 

@@ -148,7 +148,7 @@ Partial Public Class ReportFromExcel
         Next
         Dim xx As CellRange
         Dim tt As DevExpress.Spreadsheet.Worksheet = CoverWorksheet
-        Dim wb8 As DevExpress.XtraSpreadsheet.SpreadsheetControl = Nothing
+        Dim coverSpreadsheet As DevExpress.XtraSpreadsheet.SpreadsheetControl = Nothing
 
         If CoverWorksheet IsNot Nothing Then
             xx = CoverWorksheet.GetUsedRange
@@ -160,10 +160,10 @@ Partial Public Class ReportFromExcel
             If reg1.GetValue("excel_cover") IsNot Nothing AndAlso IO.File.Exists(reg1.GetValue("excel_cover")) Then
                 filename_cover_excel = reg1.GetValue("excel_cover")
             End If
-            wb8 = New DevExpress.XtraSpreadsheet.SpreadsheetControl()
-            wb8.LoadDocument(filename_cover_excel)
-            xx = wb8.ActiveWorksheet.GetUsedRange
-            tt = wb8.ActiveWorksheet
+            coverSpreadsheet = New DevExpress.XtraSpreadsheet.SpreadsheetControl()
+            coverSpreadsheet.LoadDocument(filename_cover_excel)
+            xx = coverSpreadsheet.ActiveWorksheet.GetUsedRange
+            tt = coverSpreadsheet.ActiveWorksheet
         End If
 
         For i As Integer = 0 To xx.RowCount - 1
@@ -254,11 +254,11 @@ Partial Public Class ReportFromExcel
 
         Next
 
-        ' The cover is copied in before wb8 is disposed, since tt belongs to wb8.
+        ' The cover is copied in before coverSpreadsheet is disposed, since tt belongs to coverSpreadsheet.
         If CoverWorksheet Is Nothing Then
             SpreadsheetControl1.Document.Worksheets.Insert(0, "Front cover")
             SpreadsheetControl1.Document.Worksheets(0).CopyFrom(tt)
-            wb8.Dispose()
+            coverSpreadsheet.Dispose()
         End If
         If SpreadsheetControl1.Document.Worksheets.Count > 0 Then
             SpreadsheetControl1.Document.Worksheets.ActiveWorksheet = SpreadsheetControl1.Document.Worksheets(0)
