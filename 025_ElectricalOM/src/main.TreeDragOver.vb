@@ -140,12 +140,12 @@ Partial Public Class main
         End Try
     End Sub
     Sub TreeView1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _TreeView1.DragEnter
-        Dim obj1 As Object
+        Dim formatName As Object
         Dim dragAllowed As Boolean = False
         ' Only data that offers the "ElectricalOMCommon.element" or "ElectricalOMCommon.db" format
         ' turns on the preview and the drag flag.
         For i As Integer = 0 To e.Data.GetFormats().Length - 1
-            obj1 = e.Data.GetFormats()(i)
+            formatName = e.Data.GetFormats()(i)
             If e.Data.GetFormats()(i).Equals("ElectricalOMCommon.element") OrElse e.Data.GetFormats()(i).Equals("ElectricalOMCommon.db") Then
 
                 dragAllowed = True
