@@ -263,17 +263,17 @@ Partial Module ReportDataSetFunctions
         newrow_db.Mounting = db.Mounting
         newrow_db.IPRating = db.IPRating
 
-        ' s becomes True only when a current-limited value is returned. With the menu option
+        ' faultIsLimited becomes True only when a current-limited value is returned. With the menu option
         ' unchecked it stays False. The peak then comes from RMStoPeak, using the board's Re and
         ' Xe with Xe scaled for the supply frequency.
         Dim Ipeak As Double = db.maxIsc
-        Dim s As Boolean = False
+        Dim faultIsLimited As Boolean = False
         Dim limited_fauls_max As Double = 0
         Dim Desc As String = ""
         If main.ToolStripMenuItemCalcsUseCurrentLimiting.Checked Then
-            limited_fauls_max = getLimitedFault(db.ActiveSupply, db, db.Parent, Ipeak, False, False, s, True, Desc, False, False)
+            limited_fauls_max = getLimitedFault(db.ActiveSupply, db, db.Parent, Ipeak, False, False, faultIsLimited, True, Desc, False, False)
         End If
-        If s Then
+        If faultIsLimited Then
             ' The result is converted to kA and rounded to 2 places.
             limited_fauls_max = System.Math.Round(limited_fauls_max / 1000, 2)
         Else
@@ -282,7 +282,7 @@ Partial Module ReportDataSetFunctions
 
         newrow_db.BoardRating = db.BoardRating
         newrow_db.peakF = limited_fauls_max
-        If s Then newrow_db.peakF &= " (Limited)"
+        If faultIsLimited Then newrow_db.peakF &= " (Limited)"
 
         newrow_db.Isc_board = db.MaxFautlAtBoardForReport
 
