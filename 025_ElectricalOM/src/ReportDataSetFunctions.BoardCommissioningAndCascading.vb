@@ -104,15 +104,15 @@ Partial Module ReportDataSetFunctions
                 ' -1 means no row, 0 means the outgoing device only, and 1 means the outgoing
                 ' device and the incomer. A board with an incomer but no outgoing device still
                 ' loops from 0, and the write flag then skips i = 0.
-                Dim hasCPD As Integer = -1
-                If circ.useCPD Then hasCPD = 0
+                Dim lastDeviceIndex As Integer = -1
+                If circ.useCPD Then lastDeviceIndex = 0
                 If TypeOf circ Is db Then
                     If CType(circ, db).useIncomerSC Then
-                        hasCPD = 1
+                        lastDeviceIndex = 1
                     End If
                 End If
-                If hasCPD >= 0 Then
-                    For i As Integer = 0 To hasCPD
+                If lastDeviceIndex >= 0 Then
+                    For i As Integer = 0 To lastDeviceIndex
                         Dim write As Boolean = False
                         If i = 0 AndAlso circ.useCPD Then
                             write = True
