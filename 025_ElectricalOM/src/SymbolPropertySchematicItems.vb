@@ -19,15 +19,15 @@ Public Class SymbolPropertySchematicItems
             Return _Shape.Price
         End Get
         Set(value As Double)
-            Dim s As Integer
+            Dim undoGroup As Integer
             ' Negative prices and shapes with no owner are dropped silently; zero is accepted.
             If value >= 0 AndAlso _Shape._owner IsNot Nothing Then
-                ' s ties this begin call to the matching end call below; keep the change between
+                ' undoGroup ties this begin call to the matching end call below; keep the change between
                 ' the two.
-                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol price", False, s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol price", False, undoGroup)
                 _Shape._owner._check_undo()
                 _Shape.Price = value
-                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(undoGroup)
             End If
         End Set
     End Property
@@ -40,13 +40,13 @@ Public Class SymbolPropertySchematicItems
             Return Nothing
         End Get
         Set(value As String)
-            Dim s As Integer
+            Dim undoGroup As Integer
             ' Nothing is ignored, but an empty string is applied.
             If value IsNot Nothing AndAlso _Shape._label_one IsNot Nothing AndAlso _Shape._owner IsNot Nothing Then
-                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol label text", False, s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol label text", False, undoGroup)
                 _Shape._owner._check_undo()
                 _Shape._apply_label_one(value, True)
-                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(undoGroup)
                 _Shape.Document.Redraw(True)
             End If
         End Set
@@ -59,18 +59,18 @@ Public Class SymbolPropertySchematicItems
             Return 0
         End Get
         Set(value As Double)
-            Dim s As Integer
+            Dim undoGroup As Integer
             ' Zero or negative heights are ignored, so the getter's 0 for a missing label is never
             ' written back.
             If value > 0 AndAlso _Shape._label_one IsNot Nothing AndAlso _Shape._owner IsNot Nothing Then
-                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol label size", False, s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsBeginUndo("Symbol label size", False, undoGroup)
                 _Shape._owner._check_undo()
                 _Shape._label_one.Height = value
                 _Shape._label_one.Update()
                 ' The current text is applied again after the height change, passing False where
                 ' the Text setter passes True.
                 _Shape._apply_label_one(_Shape.label_text(), False)
-                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(s)
+                ElectricalOMCommon.Functions._ActiveMain().TreeView1._RaiseNeedsEndUndo(undoGroup)
                 _Shape.Document.Redraw(True)
             End If
         End Set
