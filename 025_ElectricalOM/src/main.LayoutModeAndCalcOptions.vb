@@ -318,9 +318,9 @@ Partial Public Class main
     Private Sub ΥπολογισμόςΤελικώνΚυκλωμάτωνToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ΥπολογισμόςΤελικώνΚυκλωμάτωνToolStripMenuItem.Click
         ' Click only records the toggle as an undoable step, using the opposite of the current
         ' Checked value. The recalculation happens in CheckedChanged.
-        Dim ikey As Integer = BeginUndo("Use calculations", False, False)
+        Dim calcOptionUndoGroup As Integer = BeginUndo("Use calculations", False, False)
         AddUndoItem(New MainVariableUndoAction(Me, ΥπολογισμόςΤελικώνΚυκλωμάτωνToolStripMenuItem, Not ΥπολογισμόςΤελικώνΚυκλωμάτωνToolStripMenuItem.Checked, Nothing, False))
-        EndUndo(ikey)
+        EndUndo(calcOptionUndoGroup)
     End Sub
 
     Private Sub ΔιάκρυσηΛειτουργίαςToolStripMenuItem_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles ΔιάκρυσηΛειτουργίαςToolStripMenuItem.CheckedChanged
@@ -338,9 +338,9 @@ Partial Public Class main
         Me.Cursor = Cursors.Default
     End Sub
     Private Sub ΔιάκρυσηΛειτουργίαςToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ΔιάκρυσηΛειτουργίαςToolStripMenuItem.Click
-        Dim ikey As Integer = BeginUndo("Use Discrimination checks", False, False)
+        Dim calcOptionUndoGroup As Integer = BeginUndo("Use Discrimination checks", False, False)
         AddUndoItem(New MainVariableUndoAction(Me, ΔιάκρυσηΛειτουργίαςToolStripMenuItem, Not ΔιάκρυσηΛειτουργίαςToolStripMenuItem.Checked, Nothing, False))
-        EndUndo(ikey)
+        EndUndo(calcOptionUndoGroup)
     End Sub
 
     Private Sub ToolStripMenuItemCalcsUseCurrentLimiting_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItemCalcsUseCurrentLimiting.CheckedChanged
@@ -353,9 +353,9 @@ Partial Public Class main
         isSave = "*"
     End Sub
     Private Sub ToolStripMenuItemCalcsUseCurrentLimiting_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItemCalcsUseCurrentLimiting.Click
-        Dim ikey As Integer = BeginUndo("Use current limiting", False, False)
+        Dim calcOptionUndoGroup As Integer = BeginUndo("Use current limiting", False, False)
         AddUndoItem(New MainVariableUndoAction(Me, ToolStripMenuItemCalcsUseCurrentLimiting, Not ToolStripMenuItemCalcsUseCurrentLimiting.Checked, Nothing, False))
-        EndUndo(ikey)
+        EndUndo(calcOptionUndoGroup)
     End Sub
 
     Private Sub ToolStripComboBoxWarningsType_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ToolStripComboBoxWarningsType.SelectedIndexChanged

@@ -403,7 +403,7 @@ Partial Public Class main
         If boards.Count > 0 Then
             Dim guid_r = _schematics_control._ptr_root.DisableRedraw
             ' All layout changes form one undo step, and the drawing is redrawn once at the end.
-            Dim n = BeginUndo("Update Layout", False, False)
+            Dim layoutUndoGroup = BeginUndo("Update Layout", False, False)
             If set_layout.HasValue Then
                 For Each no In boards
                     _set_layout_mode(no, set_layout.Value)
@@ -426,7 +426,7 @@ Partial Public Class main
                     CType(no.Tag, PelmeRa.Primitives.LayoutOM).Regrow()
                 End If
             Next
-            EndUndo(n)
+            EndUndo(layoutUndoGroup)
             _schematics_control._ptr_root.EnableRedraw(guid_r, True)
             isSave = "*"
         End If

@@ -244,10 +244,10 @@ Partial Public Class main
         Catch ex As Exception
             Return False
         End Try
-        Dim i As Integer = BeginUndo(If(up, "Shift circuit up", "Shift circuit down"), True, False)
+        Dim shiftUndoGroup As Integer = BeginUndo(If(up, "Shift circuit up", "Shift circuit down"), True, False)
         board_ln._shift_keeping_phases(selected, up, True, reason)
         _name_new_spares(board)
-        EndUndo(i)
+        EndUndo(shiftUndoGroup)
         Return True
     End Function
     ''' <summary>
@@ -291,7 +291,7 @@ Partial Public Class main
 
         Me.Cursor = Cursors.WaitCursor
         Dim redraw_guid As Guid = __schematics_control._ptr_root.DisableRedraw()
-        Dim i As Integer = BeginUndo(If(delete, "Replace and delete", "Replace and keep"), True, False)
+        Dim replaceUndoGroup As Integer = BeginUndo(If(delete, "Replace and delete", "Replace and keep"), True, False)
         Dim target_index As Integer = target_element.Index
 
         ' A three-phase target is replaced by three single-phase spares. Each is inserted at
@@ -338,7 +338,7 @@ Partial Public Class main
             ' Cleared even if a replace handler throws, so later calls are not blocked.
             _replacing_keeping_phases = False
         End Try
-        EndUndo(i)
+        EndUndo(replaceUndoGroup)
         __schematics_control._ptr_root.EnableRedraw(redraw_guid, True)
         Me.Cursor = Cursors.Default
         Return True
@@ -363,11 +363,11 @@ Partial Public Class main
         End If
         Me.Cursor = Cursors.WaitCursor
         Dim redraw_guid As Guid = __schematics_control._ptr_root.DisableRedraw()
-        Dim i As Integer = BeginUndo(If(above, "Move above", "Move below"), True, False)
+        Dim moveUndoGroup As Integer = BeginUndo(If(above, "Move above", "Move below"), True, False)
         ' Same arguments with True, inside the undo step.
         _parent_circuit._move_keeping_phases(drop, target, above, True, reason)
         If board IsNot Nothing Then _name_new_spares(board)
-        EndUndo(i)
+        EndUndo(moveUndoGroup)
         TreeView1.SelectedNode = drop
         If TreeView1.SelectedNode IsNot Nothing Then
             If Not CType(TreeView1.SelectedNode, TreeNode).IsVisible Then CType(TreeView1.SelectedNode, TreeNode).EnsureVisible()

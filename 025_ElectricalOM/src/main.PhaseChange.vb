@@ -82,7 +82,7 @@ Partial Public Class main
                 Exit Sub
             End If
 
-            Dim begin = BeginUndo("Calculate the diversity factors", True, False)
+            Dim diversityUndoGroup = BeginUndo("Calculate the diversity factors", True, False)
 
             ' The first child of the supply is taken as its main board. fixDF gets True here
             ' to cover all boards, as the prompt says.
@@ -92,7 +92,7 @@ Partial Public Class main
 
             TreeView1.SelectedNode.EnsureVisible()
 
-            EndUndo(begin)
+            EndUndo(diversityUndoGroup)
 
 
             Call is_save()
@@ -112,10 +112,10 @@ Partial Public Class main
                     Exit Sub
                 End If
             End If
-            Dim begin = BeginUndo("Calculate the diversity factors", True, False)
+            Dim diversityUndoGroup = BeginUndo("Calculate the diversity factors", True, False)
             ' False limits the calculation to the selected board.
             fixDF(cb, False)
-            EndUndo(begin)
+            EndUndo(diversityUndoGroup)
             TreeView1.SelectedNode.EnsureVisible()
             updatecalcs(False)
             Call is_save()
