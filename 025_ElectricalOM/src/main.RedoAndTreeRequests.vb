@@ -371,15 +371,15 @@ Partial Public Class main
     End Sub
 
     Sub _needs_make_occupied(node_index As Integer, phase As ElectricalOMCommon.Elements.Phase, parent As ElectricalOMCommon.Tree.TreeNode, node As ElectricalOMCommon.Tree.TreeNode) Handles _TreeView1.NeedsMakeOccupied
-        Dim num As Integer
+        Dim positionCount As Integer
         ' A three-phase switchboard takes three consecutive positions, any other one position. For
         ' example, index 4 three-phase occupies positions 4, 5 and 6.
         If phase = Phase.three Then
-            num = 3
+            positionCount = 3
         Else
-            num = 1
+            positionCount = 1
         End If
-        For i As Integer = 1 To num
+        For i As Integer = 1 To positionCount
             ' A missing position is filled with a new spare before it is marked occupied.
             If Not parent.Nodes.Count - 1 >= node_index + i - 1 Then
                 Dim new_spare As New ElectricalOMCommon.spare
