@@ -36,8 +36,7 @@ Partial Public Class main
     Private Sub DefaultPDManufacturersToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DefaultPDManufacturersToolStripMenuItem.Click
         Dim manufacturerEditor As New DefaultPDManufacturerEditor
         manufacturerEditor._main = Me
-        Dim a = manufacturerEditor.ShowDialog(Me)
-        If a = DialogResult.OK Then
+        If manufacturerEditor.ShowDialog(Me) = DialogResult.OK Then
             updatecalcs(False)
         End If
         manufacturerEditor._main = Nothing
