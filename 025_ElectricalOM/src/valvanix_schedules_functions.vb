@@ -602,7 +602,7 @@ Module valvanix_schedules_functions
         Dim indexMergeForELCB As Integer = 0
         Dim indexColumnMergeForELCB As Integer = 0
         Dim ElcbMerge As db = Nothing
-        Dim tmpList As New List(Of Object())
+        Dim placeholderCells As New List(Of Object())
         For j As Integer = 0 To range.RowCount - 1
             For k As Integer = 0 To range.ColumnCount - 1
                 Dim c As Cell = range(j, k)
@@ -610,7 +610,7 @@ Module valvanix_schedules_functions
                 If CType(c, CellRange).Value.ToString().StartsWith("&c") Then
                     ' Positions are recorded once from the unchanged template and reused for every
                     ' element by adding offset.
-                    tmpList.Add({j, k, CType(c, CellRange).Value.ToString(), c})
+                    placeholderCells.Add({j, k, CType(c, CellRange).Value.ToString(), c})
 
                     If type = EnumVALVANIXExcelTemplateType.VALVANIX_DB_SCHEDULE Then
                         If CType(c, CellRange).Value.ToString = "&c_RatingIncomer" Then
@@ -632,19 +632,19 @@ Module valvanix_schedules_functions
         If type = EnumVALVANIXExcelTemplateType.VALVANIX_DB_SCHEDULE Then
             elements = DB.Valvanix_DB_Schedule.Rows
         ElseIf type = EnumVALVANIXExcelTemplateType.MDBs_and_SMDBs_schedule Then
-            Dim tmpList2 As New List(Of element)
+            Dim splitBoards As New List(Of element)
             Dim nodes As New List(Of ElectricalOMCommon.Tree.TreeNode)
             db.SetNodes(DB, nodes, True, Nothing)
             ' Every collected node must be an element, or this loop's conversion throws.
             For Each node As element In nodes
                 If TypeOf node Is db AndAlso CType(node, db).isSplitDB Then
-                    tmpList2.Add(node)
+                    splitBoards.Add(node)
                 End If
             Next
             ' Split boards are removed after the scan, because removing from nodes while
             ' enumerating it would throw. They get no row of their own. Their way number appears
             ' as a prefix on their circuits through &c_No_DB.
-            For Each r2 As element In tmpList2
+            For Each r2 As element In splitBoards
                 nodes.Remove(r2)
             Next
 
@@ -654,7 +654,7 @@ Module valvanix_schedules_functions
         ' An empty element list leaves the &c placeholders in the sheet unreplaced.
         If elements IsNot Nothing Then
             For Each row In elements
-                For Each o In tmpList
+                For Each o In placeholderCells
                     Dim cell As Cell = o(3)
                     ' o holds the template row, column, placeholder code and template cell. Adding
                     ' offset moves to the copy of that cell for the current element.
@@ -711,13 +711,13 @@ Module valvanix_schedules_functions
                     ' Rows inserted with FormatAsNext take the format of the row beneath, not the
                     ' template's. Font, fill, alignment and borders are therefore copied one by
                     ' one from the template cell held in o(3).
-                    Dim tmp As SpreadsheetFont = CType(cell, Formatting).Font
-                    Dim tmp1 As SpreadsheetFont = CType(c, Formatting).Font
-                    tmp1.Name = tmp.Name
-                    tmp1.Size = tmp.Size
-                    tmp1.Color = tmp.Color
-                    tmp1.Bold = tmp.Bold
-                    tmp1.UnderlineType = tmp.UnderlineType
+                    Dim templateFont As SpreadsheetFont = CType(cell, Formatting).Font
+                    Dim targetFont As SpreadsheetFont = CType(c, Formatting).Font
+                    targetFont.Name = templateFont.Name
+                    targetFont.Size = templateFont.Size
+                    targetFont.Color = templateFont.Color
+                    targetFont.Bold = templateFont.Bold
+                    targetFont.UnderlineType = templateFont.UnderlineType
                     CType(c, CellRange).FillColor = CType(cell, CellRange).FillColor
 
                     CType(c, Formatting).Alignment.Horizontal = CType(cell, Formatting).Alignment.Horizontal
