@@ -271,15 +271,15 @@ cont:
             If TypeOf el Is db Then
                 CType(el, db).PremisesSettings.PremisesTypeDescription = el._Remarks
             End If
-            Dim tmp = el._Remarks.Split("|")
+            Dim spaceNames = el._Remarks.Split("|")
             Dim tmp_area = x.Attribute("spacesArea").Value.Remove(x.Attribute("spacesArea").Value.Length - 1, 1).Split("|")
-            For i = 0 To tmp.Length - 1
-                el.tmp_Revit_Areas.Add(tmp(i))
+            For i = 0 To spaceNames.Length - 1
+                el.tmp_Revit_Areas.Add(spaceNames(i))
                 Dim a = CDbl(tmp_area(i))
                 ' rvt_areas is shared by all circuits and keyed by space name, so the first area
                 ' read for a name is kept.
-                If Not rvt_areas.ContainsKey(tmp(i)) Then
-                    rvt_areas.Add(tmp(i), a)
+                If Not rvt_areas.ContainsKey(spaceNames(i)) Then
+                    rvt_areas.Add(spaceNames(i), a)
                 End If
             Next
         End If
@@ -290,18 +290,18 @@ cont:
         End If
         Dim spacesCount As Integer = 0
         Dim spacesArea As Double = 0
-        Dim tmp As New List(Of String)
+        Dim countedSpaces As New List(Of String)
         ' Sub-boards and spares are skipped, and each space is counted once per board. For
         ' example, circuits serving Office (12.5) and Office|Store (8) give "2 Spaces 20.5 m²".
         For Each el As element In db.Nodes
             If TypeOf el Is db OrElse TypeOf el Is spare Then
             Else
                 If el.tmp_Revit_Areas IsNot Nothing Then
-                    For Each tmp1 In el.tmp_Revit_Areas
-                        If Not tmp.Contains(tmp1) Then
-                            tmp.Add(tmp1)
+                    For Each spaceName In el.tmp_Revit_Areas
+                        If Not countedSpaces.Contains(spaceName) Then
+                            countedSpaces.Add(spaceName)
                             spacesCount += 1
-                            spacesArea += rvt_areas(tmp1)
+                            spacesArea += rvt_areas(spaceName)
                         End If
                     Next
                 End If
