@@ -314,11 +314,11 @@ Partial Public Class main
             ' test admits, so pix is always set before SetPixel.
             If key.Contains("L1") Or key.Contains("L2") Or key.Contains("L3") Or key.Contains("3PH") Or key.Contains("1PH") Then
                 ' VB "/" divides as floating point and the Integer assignment rounds. A width of
-                ' 16 gives 2.29, so tmp is 2, and the inclusive loop paints columns 0 to 2. A
-                ' width of 20 gives tmp 3, so four columns are painted.
-                Dim tmp As Integer = Bmap.Width / 7
+                ' 16 gives 2.29, so lastStripColumn is 2, and the inclusive loop paints columns 0 to 2. A
+                ' width of 20 gives lastStripColumn 3, so four columns are painted.
+                Dim lastStripColumn As Integer = Bmap.Width / 7
                 Dim X As Integer
-                For X = 0 To tmp
+                For X = 0 To lastStripColumn
                     Dim Y As Integer
                     For Y = 0 To Bmap.Height - 1
                         Dim pix As Color
