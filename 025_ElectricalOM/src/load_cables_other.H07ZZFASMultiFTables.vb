@@ -5,7 +5,7 @@ Partial Module load_cables_other
     ''' </summary>
     Friend Function load_tablesH07ZZ_F_AS_M_F(ByVal TABLES As Collections.Hashtable)
         Dim TABLE_NAME_A As String, TABLE_NAME_B As String
-        Dim TABLE_NAME_A_DC As String, TABLE_NAME_B_DC As String
+        Dim TABLE_NAME_A_DC As String
         Dim dict_DC As Dictionary(Of Double, Double)
         TABLE_NAME_A = "H07ZZ_F_AS_M_F_A"
         TABLE_NAME_B = "H07ZZ_F_AS_M_F_B"

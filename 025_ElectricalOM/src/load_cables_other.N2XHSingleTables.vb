@@ -12,8 +12,6 @@ Partial Module load_cables_other
         Dim index_Trije As String = "N2XHS_B"
 
         Dim r As String
-        Dim kabel As String
-        Dim res As String
 
         ' Hashtable.Add throws ArgumentException when a key already exists. Calling this twice on
         ' the same TABLES therefore fails here, before any row is written. No other routine may

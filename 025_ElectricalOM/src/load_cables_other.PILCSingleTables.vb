@@ -11,7 +11,6 @@ Partial Module load_cables_other
         Dim name1 As String
         Dim name2 As String
         Dim version As String
-        Dim conductor As String
         ' Only name1 gets version entries directly in this function. name2 is just created here
         ' and passed on to AddIt and AddVdOther.
         name1 = "PILC/PVC_S_A"

@@ -1180,7 +1180,6 @@ Module load_cables_cleveland
         TABLES.Item(table_Name_A).item("in_cpc").add(50.0)
         TABLES.Item(table_Name_A).item("in_cpc").add(50.0)
 
-        Dim current_temp As Integer
 
         Dim method As String
 
@@ -1277,7 +1276,6 @@ Module load_cables_cleveland
         TABLES.Add(table_Name_A, New Hashtable)
         TABLES.Add(table_Name_V, New Hashtable)
 
-        Dim current_temp As Integer
 
         Dim method As String
 
