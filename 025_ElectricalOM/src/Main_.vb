@@ -64,10 +64,9 @@ Partial Public Class main
             Dim old As ElectricalOMCommon.Tree.TreeNode = Nothing
             Dim old_old As ElectricalOMCommon.Tree.TreeNode = Nothing
             Dim _element As element
-            Dim oa_node1 As ElectricalOMCommon.Tree.TreeNode
 
             ' This exit comes before the wait cursor is set, so there is no cursor to restore.
-            If _MainForm.e_targetnode Is Nothing OrElse _MainForm.e_targetnode.TreeNodeType = 0 Then Exit Sub
+            If _MainForm.e_targetnode Is Nothing OrElse _MainForm.e_targetnode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply Then Exit Sub
 
             Me.Cursor = Cursors.WaitCursor
             flag_do_refresh_panel = False
