@@ -83,7 +83,7 @@ Partial Public Class main
         ' parallel partners already exist.
         For Each bus In net.Buses.Values
             Dim nBus As Tree.TreeNode = bus.Node
-            If nBus.TreeNodeType = 0 Then  'supply's bus: add branch to all sources belonging to the same parallel generation
+            If nBus.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply Then  'supply's bus: add branch to all sources belonging to the same parallel generation
                 Dim supply As supply = nBus
                 ' Goes on when at least one of the two parallel lists exists, and only if the
                 ' supply has a main switchboard.
@@ -152,7 +152,7 @@ Partial Public Class main
                         End If
                     Next
                 End If
-            ElseIf Not nBus.Parent Is Nothing AndAlso nBus.TreeNodeType = 2 AndAlso TypeOf (nBus.Tag) Is SwitchBoardOM AndAlso CType(nBus, db).ParallelSwitchesCount > 1 Then 'only switches and eventually mirrored
+            ElseIf Not nBus.Parent Is Nothing AndAlso nBus.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso TypeOf (nBus.Tag) Is SwitchBoardOM AndAlso CType(nBus, db).ParallelSwitchesCount > 1 Then 'only switches and eventually mirrored
                 Dim parallel_sw As List(Of db) = CType(nBus, db).getSwitchesForParallel(True)
                 Dim parallel_switches_added As Boolean
                 parallel_switches_added = False
@@ -309,7 +309,7 @@ Partial Public Class main
             SetLengthFactor(branchElement)
 
             Dim newParent As Tree.TreeNode = node.Parent
-            If newParent.TreeNodeType = 2 Then
+            If newParent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                 Dim activeNewParent As db = newParent
                 branchElement.ActiveSupply = activeNewParent.ActiveSupply
                 branchElement._FreqXMultiplier = activeNewParent._FreqXMultiplier
@@ -319,7 +319,7 @@ Partial Public Class main
                 Else
                     branchElement.SupplyConnection = CType(newParent, db).SupplyConnection
                 End If
-            ElseIf newParent.TreeNodeType = 0 Then
+            ElseIf newParent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply Then
                 branchElement._FreqXMultiplier = CType(newParent, supply).FreqXMultiplier
                 branchElement.ActiveSupply = newParent
                 branchElement.SupplyConnection = CType(newParent, supply).SupplyConnection
@@ -386,21 +386,21 @@ Partial Public Class main
         ' Boards are always traversed, motors only if they contribute to the fault, and other
         ' children get no bus at all.
         For Each child As Tree.TreeNode In node.Nodes
-            If child.TreeNodeType = 2 Then
+            If child.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                 Dim childElement As element = child
                 ' ActualParent and ActiveSupply are set before recursing because the child's
                 ' voltage is worked out from its ActiveSupply on entry.
                 childElement.ActualParent = node
                 childElement.ClearMeshData()
-                childElement.ActiveSupply = If(node.TreeNodeType = 0, node, CType(node, element).ActiveSupply)
+                childElement.ActiveSupply = If(node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply, node, CType(node, element).ActiveSupply)
                 ' branchAngle is never changed from currentAngle, so every bus in the tree gets
                 ' the angle of its supply.
                 TraverseNode(child, net, branchAngle, sBase)
-            ElseIf child.TreeNodeType = 1 Then
+            ElseIf child.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element Then
                 Dim childMotor As element = child
                 childMotor.ActualParent = node
                 childMotor.ClearMeshData()
-                childMotor.ActiveSupply = If(node.TreeNodeType = 0, node, CType(node, element).ActiveSupply)
+                childMotor.ActiveSupply = If(node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply, node, CType(node, element).ActiveSupply)
                 If childMotor.ContributesToFault = True Then
                     TraverseNode(childMotor, net, branchAngle, sBase)
                 End If

@@ -128,7 +128,7 @@ Partial Public Class main
 			' Types 2, 1 and 3 are copied as db, element and spare. Any other node type is left
 			' out. Inserting at Count appends, so the source order is kept.
 			For Each subnode As TreeNode In from_node.Nodes
-				If subnode.TreeNodeType = 2 Then
+				If subnode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
 					Dim new_node As New db
 					new_node = copy_db(subnode, allNodes, copyWithName, False, create_circuit, Nothing, True, mapping_to_from, mapping_from_to, copied_switchboards, 0)
 
@@ -136,14 +136,14 @@ Partial Public Class main
 					' left.
 					new_node.__color = CType(subnode, element).Color
 					to_node.Nodes.Insert(to_node.Nodes.Count, new_node)
-				ElseIf subnode.TreeNodeType = 1 Then
+				ElseIf subnode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element Then
 					Dim new_node As New element
 					new_node = copy_element(subnode, copyWithName, create_circuit, , True)
 					new_node.__color = CType(subnode, element).Color
 					new_node.ImageIndex = subnode.ImageIndex
 					new_node.SelectedImageIndex = subnode.SelectedImageIndex
 					to_node.Nodes.Insert(to_node.Nodes.Count, new_node)
-				ElseIf subnode.TreeNodeType = 3 Then
+				ElseIf subnode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare Then
 					Dim new_node As New spare
 					new_node = copy_spare(subnode, copyWithName)
 					new_node.__color = CType(subnode, spare).Color

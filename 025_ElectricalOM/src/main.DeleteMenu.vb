@@ -168,7 +168,7 @@ Partial Public Class main
         If lang = "_en" Then
             ' Type 0 is a supply and 2 a board. The downstream note is added only for these
             ' types, only when the node has children, and only in English.
-            msg = "Please confirm..." & If(Not ExceptionOkRemoval AndAlso Not node Is Nothing AndAlso (node.TreeNodeType = 0 OrElse node.TreeNodeType = 2) AndAlso Not node.Nodes.Count = 0, vbNewLine & vbNewLine & "Note: The connected downstream network will be removed too", "")
+            msg = "Please confirm..." & If(Not ExceptionOkRemoval AndAlso Not node Is Nothing AndAlso (node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply OrElse node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db) AndAlso Not node.Nodes.Count = 0, vbNewLine & vbNewLine & "Note: The connected downstream network will be removed too", "")
             ttl = "Delete"
         Else
             msg = "Παρακαλώ επιβεβαιώστε..."
@@ -189,7 +189,7 @@ Partial Public Class main
 
             ' All changes up to EndUndo form one undo step.
             undono = BeginUndo("Delete", True, False)
-            If node.TreeNodeType = 0 Then
+            If node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply Then
                 '!_______________________________________________________________
                 '!     
                 '!   SUPPLIES
@@ -261,7 +261,7 @@ Partial Public Class main
                 '!   CIRCUIT BREAKERS
                 '!
                 '!_______________________________________________________________
-            ElseIf node.TreeNodeType = 2 Then
+            ElseIf node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                 ' PhPh is captured while the node is still attached. A non-zero value later
                 ' triggers regrowing the parent's drawing.
                 Dim conn As Integer = CType(node, element).PhPh
@@ -278,7 +278,7 @@ Partial Public Class main
                     Else
                         MessageBox.Show("Action cannot be completed.", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
                     End If
-                ElseIf node.Parent.TreeNodeType = 0 Then
+                ElseIf node.Parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply Then
                     ' For an orphaned layout, or a switchboard whose side B is invisible, the
                     ' whole supply is removed. Otherwise only the board is removed.
                     If Not node.Tag Is Nothing AndAlso CType(node.Tag, LayoutOM).Orphaned Then
@@ -288,7 +288,7 @@ Partial Public Class main
                     Else
                         node.Remove() ' remove supply from tree
                     End If
-                ElseIf node.Parent.TreeNodeType = 2 Then
+                ElseIf node.Parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                     Dim swbd = CType(node.Parent, db)
                     If swbd.isSwitchboard Then
                         ' _removing_circuits is True only while the node is being removed.
@@ -372,7 +372,7 @@ Partial Public Class main
                         End If
                     End If
                 End If
-            ElseIf node.TreeNodeType = 1 Then
+            ElseIf node.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element Then
                 Dim conn As Integer = CType(node, element).PhPh
                 Dim Parent = CType(node.Parent, db)
                 ' Circuits under a switchboard leave no spare; the selection moves to the

@@ -108,7 +108,7 @@ Partial Public Class main
 #Region "Boiler Plate"
 
             ' TreeNodeType 2 is a db. A DC inverter board on either side rejects the swap.
-            If _target_parent IsNot Nothing AndAlso _target_parent.TreeNodeType = 2 Then
+            If _target_parent IsNot Nothing AndAlso _target_parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                 Dim _test As db = DirectCast(_target_parent, db)
                 If _test.IsInverter AndAlso _test.DC Then
                     MessageBox.Show("Action not allowed", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
@@ -117,7 +117,7 @@ Partial Public Class main
                 End If
             End If
 
-            If _drop_parent IsNot Nothing AndAlso _drop_parent.TreeNodeType = 2 Then
+            If _drop_parent IsNot Nothing AndAlso _drop_parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                 Dim _test As db = DirectCast(_drop_parent, db)
                 If _test.IsInverter AndAlso _test.DC Then
                     MessageBox.Show("Action not allowed", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
@@ -456,7 +456,7 @@ Partial Public Class main
 
             ' This only applies when the drop parent's tree node is a db. Any kind other than "0"
             ' must parse as a number, or CDbl throws.
-            If DirectCast(_drop_layout_om, CircuitOM).TreeNode.TreeNodeType = 2 Then
+            If DirectCast(_drop_layout_om, CircuitOM).TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                 _drop_db = DirectCast(DirectCast(_drop_layout_om, CircuitOM).TreeNode, db)
                 If _drop_db.kind <> "0" Then
                     If CDbl(_drop_db.kind) < 100 Then
@@ -476,7 +476,7 @@ Partial Public Class main
             End If
 
             ' The same rule is applied to the target parent.
-            If DirectCast(_targete_layout_om, CircuitOM).TreeNode.TreeNodeType = 2 Then
+            If DirectCast(_targete_layout_om, CircuitOM).TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                 _target_db = DirectCast(DirectCast(_targete_layout_om, CircuitOM).TreeNode, db)
                 If _target_db.kind <> "0" Then
                     If CDbl(_target_db.kind) < 100 Then

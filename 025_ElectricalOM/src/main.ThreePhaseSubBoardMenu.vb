@@ -28,7 +28,7 @@ Partial Public Class main
 		End If
 
 		If is_from_edb_menu = False AndAlso
-		  TreeView1.SelectedNode.TreeNodeType = 2 Then
+		  TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
 			' Looks for three consecutive free spare ways whose first is the L1 way (Sienna).
 			' An RCD child breaks a run, since the three ways are removed as a block.
 			For Each start As Tree.TreeNode In TreeView1.SelectedNode.Nodes
@@ -36,7 +36,7 @@ Partial Public Class main
 
 				' An occupied spare or any other node resets the run. Another L1 spare
 				' restarts it at 1.
-				If start.TreeNodeType = 3 AndAlso TypeOf start Is spare AndAlso DirectCast(start, spare).OccupiedBySwitchboard = False Then
+				If start.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare AndAlso TypeOf start Is spare AndAlso DirectCast(start, spare).OccupiedBySwitchboard = False Then
 					If DirectCast(start, element).Color = Color.Sienna Then
 
 						failed_ind = 1
@@ -56,7 +56,7 @@ Partial Public Class main
 
 			' Switchboards simply get the board appended, so only ordinary boards need the
 			' three free ways.
-			If TreeView1.SelectedNode.TreeNodeType = 2 AndAlso DirectCast(TreeView1.SelectedNode, DB).isSwitchboard = False AndAlso
+			If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso DirectCast(TreeView1.SelectedNode, DB).isSwitchboard = False AndAlso
 				 failed_ind <> 3 Then
 				If lang = "_en" Then
 					System.Windows.Forms.MessageBox.Show("No available way found" & vbNewLine & "Increase the number of ways", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
@@ -71,7 +71,7 @@ Partial Public Class main
 
 				Exit Sub
 			End If
-		ElseIf is_from_edb_menu = False AndAlso TreeView1.SelectedNode.TreeNodeType = 3 Then
+		ElseIf is_from_edb_menu = False AndAlso TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare Then
 			' The selected spare and the two after it are replaced, so the selection must be
 			' the L1 way.
 			If DirectCast(TreeView1.SelectedNode, spare).Color <> Color.Sienna Then
@@ -86,7 +86,7 @@ Partial Public Class main
 			Dim sel_ind As Integer = TreeView1.SelectedNode.Index
 			Dim sel_group As Tree.TreeNode = TreeView1.SelectedNode.Parent
 			For k As Integer = sel_ind + 1 To sel_ind + 2
-				If k >= sel_group.Nodes.Count OrElse Not (sel_group.Nodes(k).TreeNodeType = 3 AndAlso TypeOf sel_group.Nodes(k) Is spare AndAlso DirectCast(sel_group.Nodes(k), spare).OccupiedBySwitchboard = False) Then
+				If k >= sel_group.Nodes.Count OrElse Not (sel_group.Nodes(k).TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare AndAlso TypeOf sel_group.Nodes(k) Is spare AndAlso DirectCast(sel_group.Nodes(k), spare).OccupiedBySwitchboard = False) Then
 					If lang = "_en" Then
 						System.Windows.Forms.MessageBox.Show("No available way found" & vbNewLine & "Increase the number of ways", "Message", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, CType(&H40000, MessageBoxOptions))
 					Else
@@ -136,7 +136,7 @@ Partial Public Class main
 		split_db.useCPD = False
 
 		Dim selected As Tree.TreeNode = TreeView1.SelectedNode
-		If TreeView1.SelectedNode.TreeNodeType = 2 Then
+		If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
 			' A board behind an inverting transformer is AC even when the parent board or its
 			' transformer is DC.
 			split_db.DC = Not DirectCast(TreeView1.SelectedNode, DB)._TransformerInverter AndAlso (DirectCast(TreeView1.SelectedNode, element).DC Or DirectCast(TreeView1.SelectedNode, DB)._TransformerDC)
@@ -150,9 +150,9 @@ Partial Public Class main
 			split_db.CTE = False
 		End If
 
-		If TreeView1.SelectedNode.TreeNodeType = 0 Then
+		If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.supply Then
 			split_db.PremisesSettings = CType(TreeView1.SelectedNode, supply).PremisesSettings.Clone
-		ElseIf TreeView1.SelectedNode.TreeNodeType = 2 Then
+		ElseIf TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
 			split_db.PremisesSettings = CType(TreeView1.SelectedNode, DB).PremisesSettings.Clone
 		ElseIf TreeView1.SelectedNode IsNot Nothing AndAlso TypeOf TreeView1.SelectedNode.Parent Is DB Then
 			split_db.PremisesSettings = CType(TreeView1.SelectedNode.Parent, DB).PremisesSettings.Clone
@@ -174,7 +174,7 @@ Partial Public Class main
 			Dim current As Tree.TreeNode
 
 			current = TreeView1.SelectedNode
-			If current.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.group OrElse current.TreeNodeType = 2 Then
+			If current.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.group OrElse current.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
 				Dim e1 As element = current
 				Dim db1 As DB = split_db
 
@@ -189,7 +189,7 @@ Partial Public Class main
 				Dim old_key As String = db1.Key
 				Dim old_name As String = db1.Name
 
-				If e1.TreeNodeType = 2 Then
+				If e1.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
 					db1._mirror(e1)
 				Else
 					db1._element_mirror(e1)
@@ -232,7 +232,7 @@ Partial Public Class main
 
 				If current.Parent IsNot Nothing Then
 
-					If current.Parent.TreeNodeType = 2 Then
+					If current.Parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
 						Dim dbsw As DB = current.Parent
 						If dbsw.isSwitchboard Then
 							' The add/remove handler is off only for the removal. The insert
@@ -277,7 +277,7 @@ Partial Public Class main
 			split_db._prevent_undo_active = True
 			undo_ind = BeginUndo("Insert Extension Board", True, False)
 
-			If TreeView1.SelectedNode.TreeNodeType = 2 Then
+			If TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
 				If DirectCast(TreeView1.SelectedNode, DB).isSwitchboard Then
 					split_db.Color = Color.White
 					TreeView1.SelectedNode.Nodes.Add(split_db)
@@ -293,7 +293,7 @@ Partial Public Class main
 					TreeView1.SelectedNode.Nodes.RemoveAt(match_ind)
 					TreeView1.SelectedNode.Nodes.Insert(match_ind, split_db)
 				End If
-			ElseIf TreeView1.SelectedNode.TreeNodeType = 3 Then
+			ElseIf TreeView1.SelectedNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.spare Then
 				Dim node_index As Integer = TreeView1.SelectedNode.Index
 				Dim group As Tree.TreeNode = TreeView1.SelectedNode.Parent
 				SetDefaultDevice(split_db, node_index, group)
@@ -309,7 +309,7 @@ Partial Public Class main
 			split_db.ExtendedTag.Source.IncomerEarthHandler()
 			_activate_for_undo_internal(split_db)
 
-			If split_db.Parent IsNot Nothing AndAlso split_db.Parent.TreeNodeType = 2 Then
+			If split_db.Parent IsNot Nothing AndAlso split_db.Parent.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
 				Dim dbcpd As DB = split_db.Parent
 				' The "0" check short-circuits before CDbl. Only a three-phase parent whose
 				' numeric kind is below 100 and uses Small3ph gets its bridges and breadth

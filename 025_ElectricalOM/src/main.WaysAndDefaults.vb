@@ -247,7 +247,7 @@ Partial Public Class main
                             If Not db.isSwitchboard Then
                                 ' A single-phase node under a three-phase rule is accepted only
                                 ' when it and the next two nodes have TreeNodeType 3.
-                                If db.Nodes.Count <= i + 2 OrElse db.Nodes(i).TreeNodeType <> 3 OrElse db.Nodes(i + 1).TreeNodeType <> 3 OrElse db.Nodes(i + 2).TreeNodeType <> 3 Then
+                                If db.Nodes.Count <= i + 2 OrElse db.Nodes(i).TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.spare OrElse db.Nodes(i + 1).TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.spare OrElse db.Nodes(i + 2).TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.spare Then
                                     Return
                                 End If
                             End If
