@@ -115,7 +115,7 @@ Partial Module ReportDataSetFunctions
                     If a Is foc Then
                         Try
                             Dim c As CircuitOM = foc.Supplies(foc.Switchboards.IndexOf(foc))
-                            r.From = If(c.TreeNode.TreeNodeType = 2, CType(c.TreeNode, ElectricalOMCommon.db).DescriptionForSchedules, c.TreeNode.Text)
+                            r.From = If(c.TreeNode.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db, CType(c.TreeNode, ElectricalOMCommon.db).DescriptionForSchedules, c.TreeNode.Text)
                         Catch ex As Exception
 
                         End Try

@@ -296,7 +296,7 @@ Partial Public Class ReportFromExcel
                     ' its circuits appear on the parent's sheet.
                     For Each el_sub As element In sdb.Nodes
                         nodes.add(el_sub)
-                        If el_sub.TreeNodeType = 2 AndAlso CType(el_sub, db).isSplitDB Then
+                        If el_sub.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(el_sub, db).isSplitDB Then
                             If el_sub.type = 1 Then
                                 multidb = True
                             End If
@@ -311,7 +311,7 @@ Partial Public Class ReportFromExcel
                         ' list, and split boards get way 0. This changes next_way on the elements
                         ' themselves.
                         For Each el_way As element In nodes
-                            If el_way.TreeNodeType = 2 AndAlso CType(el_way, db).isSplitDB Then
+                            If el_way.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(el_way, db).isSplitDB Then
                                 el_way.next_way = 0
                             Else
                                 el_way.next_way = next_way_idx
@@ -380,7 +380,7 @@ Partial Public Class ReportFromExcel
                 If ExcelTemplateType = EnumExcelTemplateType.HL_DBCBL_SCHEDULES Then
                     Dim list_el_tofill_new As New List(Of element)
                     For Each el As element In list_el_tofill
-                        If el.TreeNodeType = 2 Then
+                        If el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                             If Not list_el_tofill_new.Contains(el) Then
                                 list_el_tofill_new.Add(el)
                             End If
