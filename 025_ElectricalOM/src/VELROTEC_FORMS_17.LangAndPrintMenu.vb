@@ -122,7 +122,7 @@ Partial Public Class VELROTEC_FORMS_17
         For Each el In MainsInFirstPage
             Dim type As Integer = el.type
             ' With ThreePhaseSetting 2 this element takes one unit instead of three.
-            If el.TreeNodeType = 1 AndAlso type = 3 AndAlso el.TypeElement.ThreePhaseSetting = 2 Then type = 1
+            If el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso type = 3 AndAlso el.TypeElement.ThreePhaseSetting = 2 Then type = 1
 
             If el.Name.StartsWith("Spare") And printSpare(el) Then
                 pgTotal += type
@@ -166,10 +166,10 @@ Partial Public Class VELROTEC_FORMS_17
             ' Board pages are numbered from 1, while the mains start at page 0.
             extraPage = 1
             For Each el As ElectricalOMCommon.Tree.TreeNode In DB.Nodes
-                If el.TreeNodeType = 2 Or el.TreeNodeType = 1 Or el.Name.StartsWith("Spare") Then
+                If el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Or el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element Or el.Name.StartsWith("Spare") Then
 
                     Dim type As Integer = CType(el, ElectricalOMCommon.element).type
-                    If el.TreeNodeType = 1 AndAlso type = 3 AndAlso CType(el, ElectricalOMCommon.element).TypeElement.ThreePhaseSetting = 2 Then type = 1
+                    If el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.element AndAlso type = 3 AndAlso CType(el, ElectricalOMCommon.element).TypeElement.ThreePhaseSetting = 2 Then type = 1
 
                     If el.Name.StartsWith("Spare") And printSpare(el) Then
                         otherPgTotal += type
