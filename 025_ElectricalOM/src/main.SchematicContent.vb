@@ -274,45 +274,45 @@ Partial Public Class main
         If liveFigures.Count = 0 Then Return Nothing
 
         ' ---- Create new content figure, scale, place, optionally move ----
-        Dim schcn As SchematicContentFigure
-        schcn = New SchematicContentFigure(doc)
-        schcn.Kind = kind
+        Dim contentFigure As SchematicContentFigure
+        contentFigure = New SchematicContentFigure(doc)
+        contentFigure.Kind = kind
         ' A Nothing source is stored as an empty string on new content.
-        schcn.Source = If(source, "")
-        schcn.Content = en
-        schcn.Layer = layer
-        schcn.Scales = New MiviTro.Geometry.Vector(scale, scale, 1)
+        contentFigure.Source = If(source, "")
+        contentFigure.Content = en
+        contentFigure.Layer = layer
+        contentFigure.Scales = New MiviTro.Geometry.Vector(scale, scale, 1)
         ' With no placeAt, the origin restores the figures' original top-left. Scaling by Scales
         ' is then applied about that point.
-        schcn.Origin = If(placeAt Is Nothing, origin, New MiviTro.Geometry.gPoint(placeAt))
-        schcn.Update()
+        contentFigure.Origin = If(placeAt Is Nothing, origin, New MiviTro.Geometry.gPoint(placeAt))
+        contentFigure.Update()
 
-        schcn.Deleted = True
-        doc.Model.Entities.AddItem(schcn)
-        schcn.Deleted = False
+        contentFigure.Deleted = True
+        doc.Model.Entities.AddItem(contentFigure)
+        contentFigure.Deleted = False
 
-        _addToPageDrawing(schcn, layer)
+        _addToPageDrawing(contentFigure, layer)
 
         If placeAt Is Nothing Then
             Dim sel As New vdSelection
-            sel.Add(schcn)
+            sel.Add(contentFigure)
             doc.Redraw(True)
 
             ' When CmdMove returns False, the new figure is taken out of the model entities, the
             ' page drawing group and the user figures, and Nothing is returned.
-            If Not doc.CommandAction.CmdMove(sel, New MiviTro.Geometry.gPoint(schcn.Origin), "USER") Then
-                doc.Model.Entities.RemoveItem(schcn)
+            If Not doc.CommandAction.CmdMove(sel, New MiviTro.Geometry.gPoint(contentFigure.Origin), "USER") Then
+                doc.Model.Entities.RemoveItem(contentFigure)
                 Dim grp = _pageDrawingGroup(layer)
-                If grp IsNot Nothing Then grp.RemoveItem(schcn)
+                If grp IsNot Nothing Then grp.RemoveItem(contentFigure)
                 If _schematics_control._user_figures IsNot Nothing Then
-                    _schematics_control._user_figures.RemoveItem(schcn)
+                    _schematics_control._user_figures.RemoveItem(contentFigure)
                 End If
                 Return Nothing
             End If
         End If
 
 
-        Return schcn
+        Return contentFigure
     End Function
 
     ''' <summary>Returns True if fig currently sits inside the entity
