@@ -278,8 +278,8 @@ Partial Public Class main
                 _circuit.Tag._disable_circuit_add_remove_handler = False
                 _circuit.Nodes.Insert(_index, _new_circuit)
                 _new_circuit.Tag._undo_active = False
-                Dim lomx As PelmeRa.Primitives.GroupOM = _new_circuit.Tag
-                lomx.Small3ph = ElectricalOMCommon.GlobalData.UseSmall3ph
+                Dim newCircuitGroup As PelmeRa.Primitives.GroupOM = _new_circuit.Tag
+                newCircuitGroup.Small3ph = ElectricalOMCommon.GlobalData.UseSmall3ph
                 ' The copy becomes the JB's first and only child.
                 _new_circuit.Nodes.Insert(0, _cut_n_paste)
                 _new_circuit.Tag._undo_active = True
