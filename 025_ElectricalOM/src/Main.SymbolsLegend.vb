@@ -84,7 +84,7 @@ Partial Public Class main
 
     Private Function GetSchematicPageLegendBlocks(pageLayers As List(Of vdLayer)) As List(Of vdBlock)
         Dim doc = Me._schematics_control.ActiveDoc
-        Dim blocksDict As New List(Of vdBlock)
+        Dim legendBlocks As New List(Of vdBlock)
         Dim frames As New List(Of vdBlock)
         Dim frameInserts As New HashSet(Of vdFigure)
         For Each fr As PelmeRa.Frame In Me._schematics_control._ptr_root._layers_frames_dictionary.Values
@@ -96,7 +96,7 @@ Partial Public Class main
             ' Only protective devices add their own block here. Their user-group inserts are
             ' collected separately.
             If TypeOf sym Is VDFTypes.ProtectiveDevice AndAlso Not sym.Deleted Then
-                If sym._block IsNot Nothing AndAlso Not blocksDict.Contains(sym._block) Then blocksDict.Add(sym._block)
+                If sym._block IsNot Nothing AndAlso Not legendBlocks.Contains(sym._block) Then legendBlocks.Add(sym._block)
                 If sym._user_group IsNot Nothing Then
                     For Each uobj As vdFigure In sym._user_group
                         If TypeOf uobj Is vdInsert Then
@@ -115,12 +115,12 @@ Partial Public Class main
                     Dim fig As CustomFigure = CType(obj, CustomFigure)
 
                     Dim block As vdBlock = fig._block
-                    If block IsNot Nothing AndAlso Not blocksDict.Contains(block) Then
+                    If block IsNot Nothing AndAlso Not legendBlocks.Contains(block) Then
                         If TypeOf obj Is FinalCircuit OrElse TypeOf obj Is PowerSource OrElse TypeOf obj Is Transformer OrElse TypeOf obj Is MotorStarter Then
-                            blocksDict.Add(block)
+                            legendBlocks.Add(block)
                         ElseIf TypeOf obj Is CustomFeeder AndAlso block.Name <> "distribution_board_h15_" Then
                             'protctive devices blocks are manage like an exception. 
-                            blocksDict.Add(block)
+                            legendBlocks.Add(block)
                         End If
                     End If
 
@@ -156,9 +156,9 @@ Partial Public Class main
         ' Legend order is device blocks in model order, then SPD blocks, then manually inserted
         ' blocks, with each block listed once.
         For Each block As vdBlock In spdBlocks.Concat(frames)
-            If Not blocksDict.Contains(block) Then blocksDict.Add(block)
+            If Not legendBlocks.Contains(block) Then legendBlocks.Add(block)
         Next
-        Return blocksDict
+        Return legendBlocks
 
     End Function
     Public Sub AddSymbolsLegendToPage(Optional target As CustomVDFObjects.Schematic.SchematicContentFigure = Nothing)
@@ -321,13 +321,13 @@ Partial Public Class main
         If pageLayers Is Nothing Then pageLayers = GetSchematicPageLayers()
         If pageLayers Is Nothing Then Return
 
-        Dim blocksDict As List(Of vdBlock) = New List(Of vdBlock)
+        Dim legendBlocks As List(Of vdBlock) = New List(Of vdBlock)
         ' Every block in the document is listed, used or not. Dimension blocks and blocks with
         ' UseLegend off are dropped during placement.
         For Each block As vdBlock In Me._schematics_control.ActiveDoc.Blocks
-            blocksDict.Add(block)
+            legendBlocks.Add(block)
         Next
-        PlaceSchematicSymbolsLegend(blocksDict, SchematicLegendAll, "All Symbols Legend", pageLayers, target)
+        PlaceSchematicSymbolsLegend(legendBlocks, SchematicLegendAll, "All Symbols Legend", pageLayers, target)
     End Sub
 
 
