@@ -284,7 +284,7 @@ Partial Module ReportDataSetFunctions
 
 
         Dim BOARDS As List(Of RootContainer.BoardInfo) = main._schematics_control._ptr_root.getAllBoards(main.MultiThreadDbs, Nothing, Nothing, False)
-        Dim boards_dictionary As New List(Of element)
+        Dim tagged_boards As New List(Of element)
 
         For Each boardInfo As RootContainer.BoardInfo In BOARDS
             For Each t As Tree.TreeNode In boardInfo.getWaysForBoQ
@@ -292,19 +292,19 @@ Partial Module ReportDataSetFunctions
                     Dim b = DirectCast(t, element)
                     ' List.Contains uses Equals, so an element reached from several boards is
                     ' listed only once. The search is linear for each check.
-                    If b.EqTag IsNot Nothing AndAlso b.EqTag.Length > 0 AndAlso Not boards_dictionary.Contains(b) Then
-                        boards_dictionary.Add(b)
+                    If b.EqTag IsNot Nothing AndAlso b.EqTag.Length > 0 AndAlso Not tagged_boards.Contains(b) Then
+                        tagged_boards.Add(b)
                     End If
                 End If
             Next
         Next
 
-        If boards_dictionary.Count > 0 Then
+        If tagged_boards.Count > 0 Then
             ' EqTag cannot be null here because of the filter above. String.CompareTo is
             ' culture-sensitive, and List.Sort is unstable, so equal tags may come out in any
             ' order.
-            boards_dictionary.Sort(Function(x, y) x.EqTag.CompareTo(y.EqTag))
-            AddEqRows(boards_dictionary, DATA, main)
+            tagged_boards.Sort(Function(x, y) x.EqTag.CompareTo(y.EqTag))
+            AddEqRows(tagged_boards, DATA, main)
         End If
 
         Return DATA
