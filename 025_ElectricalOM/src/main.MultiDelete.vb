@@ -136,7 +136,7 @@ Partial Public Class main
             Else
                 TreeView1._RaiseNeedsBeginUndo("Multi Delete", True, undo_id)
             End If
-            Dim dict_of_parents As New List(Of ElectricalOMCommon.Tree.TreeNode)
+            Dim affected_parents As New List(Of ElectricalOMCommon.Tree.TreeNode)
             Dim dict_regrow As New Dictionary(Of ElectricalOMCommon.db, Guid)
             TreeView1.BeginUpdate()
             For Each nd In list
@@ -146,8 +146,8 @@ Partial Public Class main
                 Else
                     Dim do_remove = True
                     If Not nd.Parent Is Nothing Then
-                        If Not dict_of_parents.Contains(nd.Parent) Then
-                            dict_of_parents.Add(nd.Parent)
+                        If Not affected_parents.Contains(nd.Parent) Then
+                            affected_parents.Add(nd.Parent)
                             If TypeOf nd.Parent Is ElectricalOMCommon.db Then
                                 ' A board is recorded only the first time one of its children is
                                 ' met. Dictionary.Add would throw on a repeat key, and regrow is
@@ -213,7 +213,7 @@ Partial Public Class main
             Algo._removing_circuits = False
             ' Layout is re-enabled before the per-board layouts below, which need it.
             _schematics_control._ptr_root.EnableLayout(layout_id)
-            For Each nd In dict_of_parents
+            For Each nd In affected_parents
                 ' Boards left with no children are skipped.
                 If TypeOf nd Is ElectricalOMCommon.db AndAlso nd.Nodes.Count > 0 Then
                     Dim pr = CType(nd, ElectricalOMCommon.db)
