@@ -110,12 +110,12 @@ Partial Public Module Revit
         ' Equals.
         RVT_CircuitsBefore = New HashSet(Of Object)(ReferenceEqualityComparer.Instance)
         RVT_PropertiesRecorded = New HashSet(Of Tree.TreeNode)(ReferenceEqualityComparer.Instance)
-        Dim _undo_name As Integer = -1
+        Dim _undo_group As Integer = -1
         If RVT_RecordUndo Then
             rvt_main.ClearUndoRedo()
             RVT_CollectCircuits(rvt_main.TreeView1.Nodes)
-            _undo_name = rvt_main.BeginUndo("Revit Sync", True, False)
-            RVT_RecordUndo = _undo_name <> -1
+            _undo_group = rvt_main.BeginUndo("Revit Sync", True, False)
+            RVT_RecordUndo = _undo_group <> -1
         End If
         GlobalData._flag_undo_under_auto_import = RVT_RecordUndo
         Try
@@ -1016,7 +1016,7 @@ finalize:
             RootContainer._revit_sync_building_boards = False
 
             If RVT_RecordUndo Then
-                _main.EndUndo(_undo_name)
+                _main.EndUndo(_undo_group)
             Else
                 _main.ClearUndoRedo()
             End If
