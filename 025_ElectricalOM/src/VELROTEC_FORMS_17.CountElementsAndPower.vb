@@ -37,8 +37,6 @@ Partial Public Class VELROTEC_FORMS_17
     ''' </summary>
     Friend Sub countElementAndCalcPower(ByVal db As element, kind As String, type As Integer, calcType As Integer, Optional ByVal First As Boolean = True)
 
-        Dim g As Hashtable
-        Dim h
 
         Dim e2 As Double
         Dim e2int As Integer
@@ -85,15 +83,15 @@ Partial Public Class VELROTEC_FORMS_17
                     ' split equally over all three. Any other colour adds nothing. The kW figure
                     ' is stored in watts with a zero reactive part.
                     If d1.Color = Color.Sienna Then
-                        g = powers : h = "L1X" : g(h) += CDbl(mydb._RectifierLoad) * 1000 : g = powers : h = "L1Y" : g(h) += 0
+                        powers("L1X") += CDbl(mydb._RectifierLoad) * 1000 : powers("L1Y") += 0
                     ElseIf d1.Color = Color.Black Then
-                        g = powers : h = "L2X" : g(h) += CDbl(mydb._RectifierLoad) * 1000 : g = powers : h = "L2Y" : g(h) += 0
+                        powers("L2X") += CDbl(mydb._RectifierLoad) * 1000 : powers("L2Y") += 0
                     ElseIf d1.Color = Color.Gray Then
-                        g = powers : h = "L3X" : g(h) += CDbl(mydb._RectifierLoad) * 1000 : g = powers : h = "L3Y" : g(h) += 0
+                        powers("L3X") += CDbl(mydb._RectifierLoad) * 1000 : powers("L3Y") += 0
                     ElseIf d1.Color = Color.White Then
-                        g = powers : h = "L1X" : g(h) += CDbl(mydb._RectifierLoad) * 1000 / 3 : g = powers : h = "L1Y" : g(h) += 0
-                        g = powers : h = "L2X" : g(h) += CDbl(mydb._RectifierLoad) * 1000 / 3 : g = powers : h = "L2Y" : g(h) += 0
-                        g = powers : h = "L3X" : g(h) += CDbl(mydb._RectifierLoad) * 1000 / 3 : g = powers : h = "L3Y" : g(h) += 0
+                        powers("L1X") += CDbl(mydb._RectifierLoad) * 1000 / 3 : powers("L1Y") += 0
+                        powers("L2X") += CDbl(mydb._RectifierLoad) * 1000 / 3 : powers("L2Y") += 0
+                        powers("L3X") += CDbl(mydb._RectifierLoad) * 1000 / 3 : powers("L3Y") += 0
                     End If
                 Else
                     countElementAndCalcPower(d1, kind, type, calcType, False)
@@ -145,15 +143,15 @@ Partial Public Class VELROTEC_FORMS_17
 
 
                             If d1.Color = Color.Sienna Then
-                                g = powers : h = "L1X" : g(h) += d1.getWatts / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L1Y" : g(h) += d1.getWatts / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
+                                powers("L1X") += d1.getWatts / (d1.pf * d1.MotorEfficiency) : powers("L1Y") += d1.getWatts / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
                             ElseIf d1.Color = Color.Black Then
-                                g = powers : h = "L2X" : g(h) += d1.getWatts / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L2Y" : g(h) += d1.getWatts / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
+                                powers("L2X") += d1.getWatts / (d1.pf * d1.MotorEfficiency) : powers("L2Y") += d1.getWatts / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
                             ElseIf d1.Color = Color.Gray Then
-                                g = powers : h = "L3X" : g(h) += d1.getWatts / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L3Y" : g(h) += d1.getWatts / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
+                                powers("L3X") += d1.getWatts / (d1.pf * d1.MotorEfficiency) : powers("L3Y") += d1.getWatts / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
                             ElseIf d1.Color = Color.White Then
-                                g = powers : h = "L1X" : g(h) += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L1Y" : g(h) += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
-                                g = powers : h = "L2X" : g(h) += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L2Y" : g(h) += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
-                                g = powers : h = "L3X" : g(h) += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L3Y" : g(h) += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
+                                powers("L1X") += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : powers("L1Y") += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
+                                powers("L2X") += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : powers("L2Y") += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
+                                powers("L3X") += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : powers("L3Y") += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) * Math.Sqrt(1 - (d1.pf * d1.MotorEfficiency) * (d1.pf * d1.MotorEfficiency))
                             End If
 
                         ElseIf calcType = 0 Then
@@ -188,7 +186,7 @@ Partial Public Class VELROTEC_FORMS_17
                             ' key holding its circuit count.
                             If e2 > 0 Then
                                 If ProtectionPerCircuit.ContainsKey(e2) Then
-                                    g = ProtectionPerCircuit : h = e2 : g(h) += 1.0
+                                    ProtectionPerCircuit(e2) += 1.0
                                 Else
                                     ProtectionPerCircuit.Add(e2, 1.0)
                                 End If
@@ -215,20 +213,20 @@ Partial Public Class VELROTEC_FORMS_17
                             If (d1.type = 1 And (d1.kind = "0" Or d1.kind = "26")) Then
                                 powerPerCircuit = 0.1
                                 If d1.Color = Color.Sienna Then
-                                    g = powers : h = "L1X" : g(h) += 100 * d1.num : g = powers : h = "L1Y" : g(h) += 0
+                                    powers("L1X") += 100 * d1.num : powers("L1Y") += 0
                                 ElseIf d1.Color = Color.Black Then
-                                    g = powers : h = "L2X" : g(h) += 100 * d1.num : g = powers : h = "L2Y" : g(h) += 0
+                                    powers("L2X") += 100 * d1.num : powers("L2Y") += 0
                                 ElseIf d1.Color = Color.Gray Then
-                                    g = powers : h = "L3X" : g(h) += 100 * d1.num : g = powers : h = "L3Y" : g(h) += 0
+                                    powers("L3X") += 100 * d1.num : powers("L3Y") += 0
                                 End If
                             ElseIf 0 And d1.type = 1 And d1.kind = "1" Then
                                 powerPerCircuit = 6
                                 If d1.Color = Color.Sienna Then
-                                    g = powers : h = "L1X" : g(h) += 6000 : g = powers : h = "L1Y" : g(h) += 0
+                                    powers("L1X") += 6000 : powers("L1Y") += 0
                                 ElseIf d1.Color = Color.Black Then
-                                    g = powers : h = "L2X" : g(h) += 6000 : g = powers : h = "L2Y" : g(h) += 0
+                                    powers("L2X") += 6000 : powers("L2Y") += 0
                                 ElseIf d1.Color = Color.Gray Then
-                                    g = powers : h = "L3X" : g(h) += 6000 : g = powers : h = "L3Y" : g(h) += 0
+                                    powers("L3X") += 6000 : powers("L3Y") += 0
                                 End If
                             Else
 
@@ -252,30 +250,30 @@ Partial Public Class VELROTEC_FORMS_17
                                     End If
 
                                     If d1.Color = Color.Sienna Then
-                                        g = powers : h = "L1X" : g(h) += e2int : g = powers : h = "L1Y" : g(h) += 0
+                                        powers("L1X") += e2int : powers("L1Y") += 0
                                     ElseIf d1.Color = Color.Black Then
-                                        g = powers : h = "L2X" : g(h) += e2int : g = powers : h = "L2Y" : g(h) += 0
+                                        powers("L2X") += e2int : powers("L2Y") += 0
                                     ElseIf d1.Color = Color.Gray Then
-                                        g = powers : h = "L3X" : g(h) += e2int : g = powers : h = "L3Y" : g(h) += 0
+                                        powers("L3X") += e2int : powers("L3Y") += 0
                                     Else
-                                        g = powers : h = "L1X" : g(h) += e2int / 3 : g = powers : h = "L1Y" : g(h) += 0
-                                        g = powers : h = "L2X" : g(h) += e2int / 3 : g = powers : h = "L2Y" : g(h) += 0
-                                        g = powers : h = "L3X" : g(h) += e2int / 3 : g = powers : h = "L3Y" : g(h) += 0
+                                        powers("L1X") += e2int / 3 : powers("L1Y") += 0
+                                        powers("L2X") += e2int / 3 : powers("L2Y") += 0
+                                        powers("L3X") += e2int / 3 : powers("L3Y") += 0
                                     End If
                                 Else
 
                                     ' Unlike calcType 1, these circuits add getWatts / (pf ×
                                     ' efficiency) with no reactive part.
                                     If d1.Color = Color.Sienna Then
-                                        g = powers : h = "L1X" : g(h) += d1.getWatts / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L1Y" : g(h) += 0
+                                        powers("L1X") += d1.getWatts / (d1.pf * d1.MotorEfficiency) : powers("L1Y") += 0
                                     ElseIf d1.Color = Color.Black Then
-                                        g = powers : h = "L2X" : g(h) += d1.getWatts / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L2Y" : g(h) += 0
+                                        powers("L2X") += d1.getWatts / (d1.pf * d1.MotorEfficiency) : powers("L2Y") += 0
                                     ElseIf d1.Color = Color.Gray Then
-                                        g = powers : h = "L3X" : g(h) += d1.getWatts / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L3Y" : g(h) += 0
+                                        powers("L3X") += d1.getWatts / (d1.pf * d1.MotorEfficiency) : powers("L3Y") += 0
                                     ElseIf d1.Color = Color.White Then
-                                        g = powers : h = "L1X" : g(h) += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L1Y" : g(h) += 0
-                                        g = powers : h = "L2X" : g(h) += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L2Y" : g(h) += 0
-                                        g = powers : h = "L3X" : g(h) += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : g = powers : h = "L3Y" : g(h) += 0
+                                        powers("L1X") += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : powers("L1Y") += 0
+                                        powers("L2X") += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : powers("L2Y") += 0
+                                        powers("L3X") += d1.getWatts / 3 / (d1.pf * d1.MotorEfficiency) : powers("L3Y") += 0
                                     End If
                                 End If
 
