@@ -151,14 +151,14 @@ Partial Public Class options_obs
             ' exactly "False" is also read as True. Each load writes one of the two strings back,
             ' so the stored value is normalised: "yes", "" and a missing value all become "True".
             Try
-                Dim aflag As String = regKey.GetValue("Default_useSocketsOnTT")
-                Dim aflag2 As String = regKey.GetValue("Default_useDiameterForRingSockets")
-                Dim aflag3 As String = regKey.GetValue("Default_useInForRingSockets")
-                If aflag = Nothing Then
+                Dim storedSocketsOnTT As String = regKey.GetValue("Default_useSocketsOnTT")
+                Dim storedDiameterForRingSockets As String = regKey.GetValue("Default_useDiameterForRingSockets")
+                Dim storedInForRingSockets As String = regKey.GetValue("Default_useInForRingSockets")
+                If storedSocketsOnTT = Nothing Then
                     Default_useSocketsOnTT = True
                     regKey.SetValue("Default_useSocketsOnTT", "True", Microsoft.Win32.RegistryValueKind.String)
                 Else
-                    If aflag = "False" Then
+                    If storedSocketsOnTT = "False" Then
                         Default_useSocketsOnTT = False
                         regKey.SetValue("Default_useSocketsOnTT", "False", Microsoft.Win32.RegistryValueKind.String)
                     Else
@@ -166,11 +166,11 @@ Partial Public Class options_obs
                         regKey.SetValue("Default_useSocketsOnTT", "True", Microsoft.Win32.RegistryValueKind.String)
                     End If
                 End If
-                If aflag2 = Nothing Then
+                If storedDiameterForRingSockets = Nothing Then
                     Default_useDiameterForRingSockets = True
                     regKey.SetValue("Default_useDiameterForRingSockets", "True", Microsoft.Win32.RegistryValueKind.String)
                 Else
-                    If aflag2 = "False" Then
+                    If storedDiameterForRingSockets = "False" Then
                         Default_useDiameterForRingSockets = False
                         regKey.SetValue("Default_useDiameterForRingSockets", "False", Microsoft.Win32.RegistryValueKind.String)
                     Else
@@ -178,11 +178,11 @@ Partial Public Class options_obs
                         regKey.SetValue("Default_useDiameterForRingSockets", "True", Microsoft.Win32.RegistryValueKind.String)
                     End If
                 End If
-                If aflag3 = Nothing Then
+                If storedInForRingSockets = Nothing Then
                     Default_useInForRingSockets = True
                     regKey.SetValue("Default_useInForRingSockets", "True", Microsoft.Win32.RegistryValueKind.String)
                 Else
-                    If aflag3 = "False" Then
+                    If storedInForRingSockets = "False" Then
                         Default_useInForRingSockets = False
                         regKey.SetValue("Default_useInForRingSockets", "False", Microsoft.Win32.RegistryValueKind.String)
                     Else
