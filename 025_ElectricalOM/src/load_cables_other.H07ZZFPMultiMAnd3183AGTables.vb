@@ -11,7 +11,7 @@ Partial Module load_cables_other
         TABLES.Add(TABLE_ID, New Hashtable)
         TABLES.Add(TABLE_B, New Hashtable)
 
-        Dim INER As Integer = 0
+        Dim sectionIndex As Integer = 0
 
         Dim it As String
         it = "1/1/1"
@@ -31,34 +31,34 @@ Partial Module load_cables_other
         TABLES(TABLE_ID).item(it).add(70)
         TABLES(TABLE_ID).item(it).add(95)
 
-        INER = 0
-        ' Count and order match the section list above, eleven values for eleven sections. INER is
+        sectionIndex = 0
+        ' Count and order match the section list above, eleven values for eleven sections. sectionIndex is
         ' set back to 0 before each series.
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 22)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 30)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 40)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 51)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 70)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 94)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 119)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 148)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 180)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 232)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 282)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 22)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 30)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 40)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 51)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 70)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 94)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 119)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 148)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 180)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 232)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 282)
 
-        INER = 0
+        sectionIndex = 0
         ' These follow the same pairing as the ratings, one entry per section in list order.
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 31, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 19, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 12, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 7.9, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 4.7, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 2.9, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 1.85, 0.16, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 1.35, 0.155, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.99, 0.155, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.67, 0.15, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.5, 0.15, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 31, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 19, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 12, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 7.9, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 4.7, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 2.9, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 1.85, 0.16, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 1.35, 0.155, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 0.99, 0.155, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 0.67, 0.15, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 0.5, 0.15, 1)
 
         ' This arrangement goes up to 120 and 150, but the DC table below has no keys for those
         ' sections.
@@ -79,35 +79,35 @@ Partial Module load_cables_other
         TABLES(TABLE_ID).item(it).add(120)
         TABLES(TABLE_ID).item(it).add(150)
 
-        INER = 0
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 18.5)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 25)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 34)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 43)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 60)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 80)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 101)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 126)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 153)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 196)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 238)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 276)
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 319)
+        sectionIndex = 0
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 18.5)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 25)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 34)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 43)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 60)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 80)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 101)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 126)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 153)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 196)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 238)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 276)
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 319)
 
-        INER = 0
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 27, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 16, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 10, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 6.8, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 4, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 2.5, 0, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 1.6, 0.14, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 1.15, 0.135, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.86, 0.135, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.59, 0.13, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.43, 0.13, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.34, 0.13, 1)
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 0.28, 0.125, 1)
+        sectionIndex = 0
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 27, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 16, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 10, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 6.8, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 4, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 2.5, 0, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 1.6, 0.14, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 1.15, 0.135, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 0.86, 0.135, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 0.59, 0.13, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 0.43, 0.13, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 0.34, 0.13, 1)
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 0.28, 0.125, 1)
 
         Dim DATA_TABLE_DC As Dictionary(Of Double, Double)
 
@@ -144,7 +144,7 @@ Partial Module load_cables_other
         TABLES.Add(TABLE_ID, New Hashtable)
         TABLES.Add(TABLE_B, New Hashtable)
 
-        Dim INER As Integer = 0
+        Dim sectionIndex As Integer = 0
 
         Dim it As String
         it = "1/1/1"
@@ -152,22 +152,22 @@ Partial Module load_cables_other
 
         TABLES(TABLE_ID).item(it).add(4)
 
-        INER = 0
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 34)
+        sectionIndex = 0
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 34)
 
-        INER = 0
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 4.95, 0, 2)
+        sectionIndex = 0
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 4.95, 0, 2)
 
         it = "1/2/3"
         TABLES(TABLE_ID).add(it, New ArrayList)
 
         TABLES(TABLE_ID).item(it).add(4)
 
-        INER = 0
-        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, INER, 34)
+        sectionIndex = 0
+        load_data_tables17.AddIt(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 34)
 
-        INER = 0
-        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, INER, 4.95, 0, 2)
+        sectionIndex = 0
+        load_data_tables17.AddVdOther(TABLES, TABLE_ID, TABLE_B, it, sectionIndex, 4.95, 0, 2)
 
         Dim DATA_TABLE_DC As Dictionary(Of Double, Double)
 
