@@ -15,10 +15,10 @@ Partial Module load_cables_flexible_4F
         TABLES.Add(TABLE_NAME, New Hashtable)
         TABLES.Add(TABLE_NAME_B, New Hashtable)
 
-        Dim CABLE_NUMBER As Integer
+        Dim sectionIndex As Integer
         Dim KEY As String
 
-        CABLE_NUMBER = 0
+        sectionIndex = 0
         KEY = "1/1/1"
         ' The Hashtable indexer returns Object, so these add and item calls are late-bound. A
         ' misspelt member fails only at run time.
@@ -33,28 +33,28 @@ Partial Module load_cables_flexible_4F
         TABLES(TABLE_NAME).item(KEY).add(2.5)
         TABLES(TABLE_NAME).item(KEY).add(4)
 
-        CABLE_NUMBER = 0
+        sectionIndex = 0
 
         ' There are seven AddIt calls, the same count as the seven cross-sections under this key.
         ' Adding or removing a section needs a matching change here and in the AddVdOther run.
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 3)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 6)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 10)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 13)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 16)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 25)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 32)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 3)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 6)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 10)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 13)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 16)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 25)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 32)
 
-        CABLE_NUMBER = 0
+        sectionIndex = 0
         ' The third argument is 0 in every row for this key. Every row gets the same steel-cable
         ' value.
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 93, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 62, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 46, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 37, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 32, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 19, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 12, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 93, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 62, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 46, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 37, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 32, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 19, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 12, 0, CABLE_DE_ACERO)
 
         ' This key has no 1.25 entry, so it has six sections, six AddIt calls and six AddVdOther
         ' calls.
@@ -67,22 +67,22 @@ Partial Module load_cables_flexible_4F
         TABLES(TABLE_NAME).item(KEY).add(2.5)
         TABLES(TABLE_NAME).item(KEY).add(4)
 
-        CABLE_NUMBER = 0
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 3)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 6)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 10)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 16)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 20)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 25)
+        sectionIndex = 0
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 3)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 6)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 10)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 16)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 20)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 25)
 
-        CABLE_NUMBER = 0
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 80, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 54, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 40, 0, CABLE_DE_ACERO)
+        sectionIndex = 0
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 80, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 54, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 40, 0, CABLE_DE_ACERO)
         ' From this row on, the third argument changes from 0 to 0.175.
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 27, 0.175, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 16, 0.175, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 10, 0.175, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 27, 0.175, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 16, 0.175, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 10, 0.175, CABLE_DE_ACERO)
 
 
         load_tables4F3150 = 0
@@ -102,10 +102,10 @@ Partial Module load_cables_flexible_4F
         TABLES.Add(TABLE_NAME, New Hashtable)
         TABLES.Add(TABLE_NAME_B, New Hashtable)
 
-        Dim CABLE_NUMBER As Integer
+        Dim sectionIndex As Integer
         Dim KEY As String
 
-        CABLE_NUMBER = 0
+        sectionIndex = 0
         KEY = "1/1/1"
         TABLES(TABLE_NAME).add(KEY, New ArrayList)
         TABLES(TABLE_NAME).item(KEY).add(0.5)
@@ -116,23 +116,23 @@ Partial Module load_cables_flexible_4F
         TABLES(TABLE_NAME).item(KEY).add(2.5)
         TABLES(TABLE_NAME).item(KEY).add(4)
 
-        CABLE_NUMBER = 0
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 3)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 6)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 10)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 13)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 16)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 25)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 32)
+        sectionIndex = 0
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 3)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 6)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 10)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 13)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 16)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 25)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 32)
 
-        CABLE_NUMBER = 0
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 93, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 62, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 46, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 37, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 32, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 19, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 12, 0, CABLE_DE_ACERO)
+        sectionIndex = 0
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 93, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 62, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 46, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 37, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 32, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 19, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 12, 0, CABLE_DE_ACERO)
 
 
         KEY = "1/2/3"
@@ -144,21 +144,21 @@ Partial Module load_cables_flexible_4F
         TABLES(TABLE_NAME).item(KEY).add(2.5)
         TABLES(TABLE_NAME).item(KEY).add(4)
 
-        CABLE_NUMBER = 0
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 3)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 6)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 10)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 16)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 20)
-        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 25)
+        sectionIndex = 0
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 3)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 6)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 10)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 16)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 20)
+        AddIt(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 25)
 
-        CABLE_NUMBER = 0
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 80, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 54, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 40, 0, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 27, 0.175, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 16, 0.175, CABLE_DE_ACERO)
-        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, CABLE_NUMBER, 10, 0.175, CABLE_DE_ACERO)
+        sectionIndex = 0
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 80, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 54, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 40, 0, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 27, 0.175, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 16, 0.175, CABLE_DE_ACERO)
+        AddVdOther(TABLES, TABLE_NAME, TABLE_NAME_B, KEY, sectionIndex, 10, 0.175, CABLE_DE_ACERO)
 
         load_tables4F3185 = 0
 
