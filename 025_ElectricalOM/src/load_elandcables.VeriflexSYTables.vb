@@ -10,7 +10,7 @@ Partial Module load_elandcables
         ' once per TABLES instance.
         TABLES.Add(tableName1Pname, New Hashtable)
         TABLES.Add(tableName1Sname, New Hashtable)
-        Dim Ri As Integer = 0
+        Dim sectionIndex As Integer = 0
         ' Each key opens its own size list in the A table, and the rows that follow for that key
         ' are tied to it.
         Dim str = "1/1/1"
@@ -32,29 +32,29 @@ Partial Module load_elandcables
         TABLES.Item(tableName1Pname).item(str).add(35)
         ' Ten ratings follow, one per size above and in the same order, so a new size needs a
         ' rating at the same position.
-        Ri = 0
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 12.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 15.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 18.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 26.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 34.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 44.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 61.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 82.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 108.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 135.0)
-        Ri = 0
+        sectionIndex = 0
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 12.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 15.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 18.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 26.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 34.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 44.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 61.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 82.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 108.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 135.0)
+        sectionIndex = 0
         ' The last argument is 2 in this set and Math.Sqrt(3), about 1.732, in the set below.
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 31.11, 0.0, 2)
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 23.33, 0.0, 2)
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 15.91, 0.0, 2)
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 9.55, 0.0, 2)
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 5.92, 0.0, 2)
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 3.95, 0.0, 2)
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 2.29, 0.0, 2)
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 1.45, 0.0, 2)
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 0.93, 0.0, 2)
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 0.66, 0.0, 2)
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 31.11, 0.0, 2)
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 23.33, 0.0, 2)
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 15.91, 0.0, 2)
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 9.55, 0.0, 2)
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 5.92, 0.0, 2)
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 3.95, 0.0, 2)
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 2.29, 0.0, 2)
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 1.45, 0.0, 2)
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 0.93, 0.0, 2)
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 0.66, 0.0, 2)
 
         str = "1/2/3"
         '0.6/1KV 1 cable with neutral
@@ -73,34 +73,34 @@ Partial Module load_elandcables
         TABLES.Item(tableName1Pname).item(str).add(70)
         TABLES.Item(tableName1Pname).item(str).add(95)
         ' Thirteen sizes here and thirteen ratings below, up to 95.
-        Ri = 0
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 12.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 15.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 18.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 26.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 34.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 44.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 61.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 82.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 108.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 135.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 168.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 207.0)
-        AddIt(TABLES, tableName1Pname, tableName1Sname, str, Ri, 223.0)
-        Ri = 0
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 31.11, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 23.33, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 15.91, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 9.55, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 5.92, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 3.95, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 2.29, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 1.45, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 0.93, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 0.66, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 0.46, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 0.33, 0.0, Math.Sqrt(3))
-        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, Ri, 0.25, 0.0, Math.Sqrt(3))
+        sectionIndex = 0
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 12.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 15.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 18.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 26.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 34.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 44.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 61.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 82.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 108.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 135.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 168.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 207.0)
+        AddIt(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 223.0)
+        sectionIndex = 0
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 31.11, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 23.33, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 15.91, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 9.55, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 5.92, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 3.95, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 2.29, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 1.45, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 0.93, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 0.66, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 0.46, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 0.33, 0.0, Math.Sqrt(3))
+        AddVdOther(TABLES, tableName1Pname, tableName1Sname, str, sectionIndex, 0.25, 0.0, Math.Sqrt(3))
 
         ' Each DC value is exactly twice the per-size figure passed to AddVdOther. For 0.75 that
         ' is 2 × 31.11 = 62.22.
