@@ -12,7 +12,7 @@ Partial Module load_cables_flexible_4F
 
         Dim sheet As String
         Dim sheetDC As String
-        Dim Ik As Integer
+        Dim sectionIndex As Integer
         Dim cableName As String
 
         sheet = "4H2.16A"
@@ -22,7 +22,7 @@ Partial Module load_cables_flexible_4F
         TABLES.Add(sheet, New Hashtable)
         TABLES.Add(sheetDC, New Hashtable)
 
-        Ik = 0
+        sectionIndex = 0
         cableName = "1/1/1"
         ' Each cable name gets its list of conductor sizes in ascending order. The AddIt and AddVd
         ' runs below give one value per size, in the same order, so their counts must match this
@@ -34,22 +34,22 @@ Partial Module load_cables_flexible_4F
         TABLES(sheet).item(cableName).add(16)
         TABLES(sheet).item(cableName).add(25)
 
-        Ik = 0
+        sectionIndex = 0
         ' One current value per size, in list order: 4 maps to 41 and 25 maps to 131.
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 41)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 53)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 73)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 99)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 131)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 41)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 53)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 73)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 99)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 131)
 
-        Ik = 0
-        ' Ik is reset before each run so the run starts at the first size again. The second figure
+        sectionIndex = 0
+        ' sectionIndex is reset before each run so the run starts at the first size again. The second figure
         ' is 0 up to size 16 and non-zero from 25 upward.
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 13, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 8.4, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 5, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 3.1, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 2, 0.175)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 13, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 8.4, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 5, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 3.1, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 2, 0.175)
 
         cableName = "1/2/3"
         ' This list runs from 4 to 300, which is 14 sizes. The 14 AddIt and 14 AddVd calls below
@@ -70,37 +70,37 @@ Partial Module load_cables_flexible_4F
         TABLES(sheet).item(cableName).add(240)
         TABLES(sheet).item(cableName).add(300)
 
-        Ik = 0
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 36)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 47)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 64)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 86)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 114)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 140)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 170)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 216)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 262)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 303)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 348)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 397)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 467)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 537)
+        sectionIndex = 0
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 36)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 47)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 64)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 86)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 114)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 140)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 170)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 216)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 262)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 303)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 348)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 397)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 467)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 537)
 
-        Ik = 0
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 11, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 7.3, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 4.3, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 2.7, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 1.7, 0.15)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 1.2, 0.15)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.9, 0.145)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.61, 0.14)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.46, 0.135)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.36, 0.135)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.29, 0.135)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.24, 0.13)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.185, 0.13)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.145, 0.125)
+        sectionIndex = 0
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 11, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 7.3, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 4.3, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 2.7, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 1.7, 0.15)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 1.2, 0.15)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.9, 0.145)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.61, 0.14)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.46, 0.135)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.36, 0.135)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.29, 0.135)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.24, 0.13)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.185, 0.13)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.145, 0.125)
 
 
         cableName = "24/1/1"
@@ -111,19 +111,19 @@ Partial Module load_cables_flexible_4F
         TABLES(sheet).item(cableName).add(16)
         TABLES(sheet).item(cableName).add(25)
 
-        Ik = 0
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 43)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 53)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 71)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 91)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 116)
+        sectionIndex = 0
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 43)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 53)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 71)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 91)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 116)
 
-        Ik = 0
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 12, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 7.7, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 4.6, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 2.9, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 1.85, 0.175)
+        sectionIndex = 0
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 12, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 7.7, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 4.6, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 2.9, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 1.85, 0.175)
 
         cableName = "24/2/3"
         ' This list stops at 240, one size short of "1/2/3", so its runs below have 13 entries
@@ -143,35 +143,35 @@ Partial Module load_cables_flexible_4F
         TABLES(sheet).item(cableName).add(185)
         TABLES(sheet).item(cableName).add(240)
 
-        Ik = 0
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 36)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 44)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 58)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 75)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 96)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 115)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 135)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 167)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 197)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 223)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 251)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 281)
-        Call AddIt(TABLES, sheet, sheetDC, cableName, Ik, 324)
+        sectionIndex = 0
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 36)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 44)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 58)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 75)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 96)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 115)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 135)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 167)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 197)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 223)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 251)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 281)
+        Call AddIt(TABLES, sheet, sheetDC, cableName, sectionIndex, 324)
 
-        Ik = 0
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 10, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 6.7, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 4, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 2.5, 0)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 1.6, 0.15)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 1.15, 0.15)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.84, 0.145)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.58, 0.14)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.43, 0.14)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.34, 0.135)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.27, 0.135)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.22, 0.13)
-        Call AddVd(TABLES, sheet, sheetDC, cableName, Ik, 0.17, 0.13)
+        sectionIndex = 0
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 10, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 6.7, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 4, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 2.5, 0)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 1.6, 0.15)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 1.15, 0.15)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.84, 0.145)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.58, 0.14)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.43, 0.14)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.34, 0.135)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.27, 0.135)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.22, 0.13)
+        Call AddVd(TABLES, sheet, sheetDC, cableName, sectionIndex, 0.17, 0.13)
 
 
         ' These entries are keyed by size as a Double, not by cable name. Dictionary.Add throws on
