@@ -23,8 +23,8 @@ Partial Module load_cables_other
         '===Ένας αγωγός===
 
 
-        Dim ik As Integer
-        ik = 0
+        Dim sectionIndex As Integer
+        sectionIndex = 0
 
         Dim index As String
         index = "1/1/1"
@@ -58,51 +58,51 @@ Partial Module load_cables_other
 
         '---------------------------
 
-        ik = 0
+        sectionIndex = 0
 
 
-        ' One current per size, in the same order as the size list. ik starts at 0, so the first
+        ' One current per size, in the same order as the size list. sectionIndex starts at 0, so the first
         ' value pairs with 1 mm².
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 18)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 23)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 32)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 43)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 56)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 77)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 102)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 136)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 168)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 203)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 254)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 299)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 363)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 416)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 475)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 559)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 637)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 18)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 23)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 32)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 43)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 56)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 77)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 102)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 136)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 168)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 203)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 254)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 299)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 363)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 416)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 475)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 559)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 637)
 
         '==========================
-        ik = 0
+        sectionIndex = 0
 
         ' The last argument is 2 for single-phase, covering the outgoing and return conductor. The
         ' three-phase series below reuses the same per-size values with the square root of 3.
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 24.545, 0, 2) '1 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 16.741, 0, 2) '1.5 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 10.044, 0, 2) '2.5 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 6.231, 0, 2) '4 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 4.154, 0, 2) '6 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 2.404, 0, 2) '10 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 1.523, 0, 2) '16 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.982, 0, 2) '25 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.697, 0, 2) '35 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.486, 0, 2) '50 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.342, 0, 2) '70 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.259, 0, 2) '95 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.203, 0, 2) '120 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.162, 0, 2) '150 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.133, 0, 2) '185 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.101, 0, 2) '240 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.081, 0, 2) '300 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 24.545, 0, 2) '1 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 16.741, 0, 2) '1.5 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 10.044, 0, 2) '2.5 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 6.231, 0, 2) '4 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 4.154, 0, 2) '6 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 2.404, 0, 2) '10 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 1.523, 0, 2) '16 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.982, 0, 2) '25 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.697, 0, 2) '35 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.486, 0, 2) '50 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.342, 0, 2) '70 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.259, 0, 2) '95 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.203, 0, 2) '120 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.162, 0, 2) '150 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.133, 0, 2) '185 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.101, 0, 2) '240 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.081, 0, 2) '300 mm²
 
         '===Δύο αγωγοί===
 
@@ -132,50 +132,50 @@ Partial Module load_cables_other
 
         '------------------------------------------------------
 
-        ik = 0
+        sectionIndex = 0
 
         ' Every current here is lower than the 1/1/1 value for the same size, for example 16 A
         ' against 18 A at 1 mm².
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 16)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 21)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 29)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 38)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 50)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 68)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 92)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 122)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 150)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 182)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 232)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 281)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 325)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 373)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 425)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 500)
-        AddIt(TABLES, table_nameA, table_nameB, index, ik, 588)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 16)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 21)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 29)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 38)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 50)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 68)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 92)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 122)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 150)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 182)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 232)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 281)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 325)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 373)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 425)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 500)
+        AddIt(TABLES, table_nameA, table_nameB, index, sectionIndex, 588)
 
-        ' ik is set back to 0 so the voltage-drop series again starts at 1 mm².
-        ik = 0
+        ' sectionIndex is set back to 0 so the voltage-drop series again starts at 1 mm².
+        sectionIndex = 0
 
         ' Only the factor differs from the single-phase series: about 1.732 instead of 2 for each
         ' size.
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 24.545, 0, Math.Sqrt(3)) '1 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 16.741, 0, Math.Sqrt(3)) '1.5 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 10.044, 0, Math.Sqrt(3)) '2.5 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 6.231, 0, Math.Sqrt(3)) '4 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 4.154, 0, Math.Sqrt(3)) '6 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 2.404, 0, Math.Sqrt(3)) '10 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 1.523, 0, Math.Sqrt(3)) '16 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.982, 0, Math.Sqrt(3)) '25 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.697, 0, Math.Sqrt(3)) '35 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.486, 0, Math.Sqrt(3)) '50 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.342, 0, Math.Sqrt(3)) '70 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.259, 0, Math.Sqrt(3)) '95 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.203, 0, Math.Sqrt(3)) '120 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.162, 0, Math.Sqrt(3)) '150 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.133, 0, Math.Sqrt(3)) '185 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.101, 0, Math.Sqrt(3)) '240 mm²
-        AddVdOther(TABLES, table_nameA, table_nameB, index, ik, 0.081, 0, Math.Sqrt(3)) '300 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 24.545, 0, Math.Sqrt(3)) '1 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 16.741, 0, Math.Sqrt(3)) '1.5 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 10.044, 0, Math.Sqrt(3)) '2.5 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 6.231, 0, Math.Sqrt(3)) '4 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 4.154, 0, Math.Sqrt(3)) '6 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 2.404, 0, Math.Sqrt(3)) '10 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 1.523, 0, Math.Sqrt(3)) '16 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.982, 0, Math.Sqrt(3)) '25 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.697, 0, Math.Sqrt(3)) '35 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.486, 0, Math.Sqrt(3)) '50 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.342, 0, Math.Sqrt(3)) '70 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.259, 0, Math.Sqrt(3)) '95 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.203, 0, Math.Sqrt(3)) '120 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.162, 0, Math.Sqrt(3)) '150 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.133, 0, Math.Sqrt(3)) '185 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.101, 0, Math.Sqrt(3)) '240 mm²
+        AddVdOther(TABLES, table_nameA, table_nameB, index, sectionIndex, 0.081, 0, Math.Sqrt(3)) '300 mm²
 
         Dim CalcF As New Dictionary(Of Double, Double)
         ' Lookups must use this exact key, which does not follow the pattern of the two table
