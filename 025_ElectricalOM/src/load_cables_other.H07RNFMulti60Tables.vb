@@ -11,7 +11,7 @@ Partial Module load_cables_other
         TABLES.Add(_table_name_A1, New Hashtable)
         TABLES.Add(_table_name_B1, New Hashtable)
 
-        Dim current_elem As Integer = 0
+        Dim sectionIndex As Integer = 0
         Dim current_key As String
 
         ' Each key gets seventeen conductor sizes, from 1 to 300, in ascending order. Every value
@@ -38,51 +38,51 @@ Partial Module load_cables_other
         TABLES(_table_name_A1).item(current_key).add(240)
         TABLES(_table_name_A1).item(current_key).add(300)
 
-        ' current_elem goes back to zero before each run of calls, so each run starts again at the
+        ' sectionIndex goes back to zero before each run of calls, so each run starts again at the
         ' first size.
-        current_elem = 0
+        sectionIndex = 0
         ' Current ratings for this key, one per size, from 15.5 for 1 up to 509 for 300.
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 15.5)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 19.5)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 26)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 35)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 44)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 62)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 82)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 109)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 135)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 169)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 211)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 250)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 292)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 335)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 378)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 447)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 509)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 15.5)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 19.5)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 26)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 35)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 44)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 62)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 82)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 109)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 135)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 169)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 211)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 250)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 292)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 335)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 378)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 447)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 509)
 
-        ' current_elem is reset again because the voltage-drop run walks the same seventeen sizes.
-        current_elem = 0
+        ' sectionIndex is reset again because the voltage-drop run walks the same seventeen sizes.
+        sectionIndex = 0
         ' The first number is half the DC resistance of the same size in the table built below.
         ' For example, 22.604 = 45.208 / 2 for size 1, and 0.074 = 0.148 / 2 for size 300. The
         ' last argument is the circuit multiplier: 2 here and Math.Sqrt(3) for the second key. The
         ' middle argument is 0 for every size.
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 22.604, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 15.417, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 9.25, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 5.738, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 3.825, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 2.214, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 1.403, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.904, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.642, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.447, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.315, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.239, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.187, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.15, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.123, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.093, 0, 2)
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.074, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 22.604, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 15.417, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 9.25, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 5.738, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 3.825, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 2.214, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 1.403, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.904, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.642, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.447, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.315, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.239, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.187, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.15, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.123, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.093, 0, 2)
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.074, 0, 2)
 
         ' The size list matches the one for the first key. Only the ratings and the voltage-drop
         ' multiplier differ.
@@ -106,47 +106,47 @@ Partial Module load_cables_other
         TABLES(_table_name_A1).item(current_key).add(240)
         TABLES(_table_name_A1).item(current_key).add(300)
 
-        current_elem = 0
+        sectionIndex = 0
         ' These ratings are lower than the first key's at every size, for example 13 against 15.5
         ' for size 1.
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 13)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 16)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 22)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 30)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 37)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 52)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 69)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 92)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 114)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 143)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 178)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 210)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 246)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 282)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 319)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 377)
-        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 430)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 13)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 16)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 22)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 30)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 37)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 52)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 69)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 92)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 114)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 143)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 178)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 210)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 246)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 282)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 319)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 377)
+        load_data_tables17.AddIt(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 430)
 
         ' The values are identical to the run for "1/1/1". Only the last argument changes, from 2
         ' to Math.Sqrt(3).
-        current_elem = 0
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 22.604, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 15.417, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 9.25, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 5.738, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 3.825, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 2.214, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 1.403, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.904, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.642, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.447, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.315, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.239, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.187, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.15, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.123, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.093, 0, Math.Sqrt(3))
-        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, current_elem, 0.074, 0, Math.Sqrt(3))
+        sectionIndex = 0
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 22.604, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 15.417, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 9.25, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 5.738, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 3.825, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 2.214, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 1.403, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.904, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.642, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.447, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.315, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.239, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.187, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.15, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.123, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.093, 0, Math.Sqrt(3))
+        load_data_tables17.AddVdOther(TABLES, _table_name_A1, _table_name_B1, current_key, sectionIndex, 0.074, 0, Math.Sqrt(3))
 
         Dim DC_table As Dictionary(Of Double, Double)
         DC_table = New Dictionary(Of Double, Double)
