@@ -80,13 +80,13 @@ Module load_iec_cables
         'tag on 13/08/2021
         Dim s As String = "52B_2_4_10_S" 'tag 2025
         Dim cii As String = "N/A"
-        Dim zz As Integer
+        Dim sectionIndex As Integer
         ' Hashtable.Add throws if s is already present, so this must run only once per TABLES
         ' instance.
         TABLES.Add(s, New Collections.Hashtable)
-        ' zz is set to 0 before every run of AddIt calls. Keep that reset in front of any new
+        ' sectionIndex is set to 0 before every run of AddIt calls. Keep that reset in front of any new
         ' arrangement.
-        zz = 0
+        sectionIndex = 0
         Dim ci As String
         ci = "4/1/1" 'single-phase but common structre with three-phase cables
         ' Each ci must be unique within table s; adding the same arrangement twice throws.
@@ -110,23 +110,23 @@ Module load_iec_cables
         ' Sixteen sizes above and sixteen currents below, both ascending. In this arrangement 1.5
         ' mm² goes with 14.5 A and 300 mm² with 367 A. Keep both lists the same length and order
         ' when editing.
-        zz = 0
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 14.5)          'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 19.5)          'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 26)            'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 34)
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 46)            'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 61)
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 80)            'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 99)            'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 119)          'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 151)          'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 182)
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 210)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 240)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 273)
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 321)
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 367)        'tag on 20/03/2020
+        sectionIndex = 0
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 14.5)          'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 19.5)          'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 26)            'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 34)
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 46)            'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 61)
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 80)            'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 99)            'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 119)          'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 151)          'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 182)
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 210)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 240)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 273)
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 321)
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 367)        'tag on 20/03/2020
 
         ci = "3/1/1" 'single-phase but common structre with three-phase cables
         TABLES(s).add(ci, New ArrayList)
@@ -146,25 +146,25 @@ Module load_iec_cables
         TABLES(s).item(ci).add(185)
         TABLES(s).item(ci).add(240)
         TABLES(s).item(ci).add(300)
-        zz = 0
+        sectionIndex = 0
         ' Sixteen currents for the sixteen sizes above, from 17.5 A at 1.5 mm² to 458 A at 300
         ' mm².
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 17.5)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 24)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 32)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 41)          'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 57)          'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 76)          'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 101)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 125)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 151)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 192)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 232)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 269)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 300)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 341)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 400)           'tag on 20/03/2020
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 458)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 17.5)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 24)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 32)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 41)          'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 57)          'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 76)          'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 101)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 125)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 151)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 192)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 232)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 269)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 300)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 341)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 400)           'tag on 20/03/2020
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 458)           'tag on 20/03/2020
 
         ci = "24/1/1"
         TABLES(s).add(ci, New ArrayList)
@@ -184,24 +184,24 @@ Module load_iec_cables
         TABLES(s).item(ci).add(185)
         TABLES(s).item(ci).add(240)
         TABLES(s).item(ci).add(300)
-        zz = 0
+        sectionIndex = 0
         ' Sixteen currents for the sixteen sizes above, from 22 A at 1.5 mm² to 379 A at 300 mm².
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 22)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 29)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 37)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 46)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 60)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 78)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 99)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 119)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 140)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 173)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 204)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 231)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 261)            'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 292)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 336)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 379)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 22)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 29)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 37)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 46)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 60)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 78)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 99)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 119)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 140)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 173)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 204)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 231)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 261)            'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 292)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 336)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 379)           'tag on 04/06/2016
 
         ci = "11/1/1"
         TABLES(s).add(ci, New ArrayList)
@@ -218,22 +218,22 @@ Module load_iec_cables
         TABLES(s).item(ci).add(400)
         TABLES(s).item(ci).add(500)
         TABLES(s).item(ci).add(630)
-        zz = 0
+        sectionIndex = 0
         ' Thirteen currents for the thirteen sizes above, from 131 A at 25 mm² to 1005 A at 630
         ' mm².
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 131)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 162)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 196)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 251)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 304)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 352)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 406)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 463)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 546)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 629)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 754)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 868)           'tag on 04/06/2016
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 1005)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 131)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 162)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 196)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 251)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 304)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 352)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 406)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 463)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 546)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 629)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 754)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 868)           'tag on 04/06/2016
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 1005)           'tag on 04/06/2016
 
         ci = "11/2/3"
         TABLES(s).add(ci, New ArrayList) 'still does not exist in IEC FDIS 2021 version
@@ -250,22 +250,22 @@ Module load_iec_cables
         TABLES(s).item(ci).add(400)     'tag on 15/04/2013
         TABLES(s).item(ci).add(500)     'tag on 04/04/2013
         TABLES(s).item(ci).add(630)     'tag on 04/04/2013
-        zz = 0
+        sectionIndex = 0
         ' Thirteen currents for the thirteen sizes above, from 114 A at 25 mm² to 1005 A at 630
         ' mm².
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 114)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 143)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 174)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 225)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 275)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 321)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 372)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 427)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 507)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 629)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 754)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 868)          'tag on 15/04/2013
-        load_data_tables17.AddIt(TABLES, s, cii, ci, zz, 1005)          'tag on 04/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 114)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 143)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 174)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 225)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 275)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 321)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 372)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 427)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 507)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 629)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 754)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 868)          'tag on 15/04/2013
+        load_data_tables17.AddIt(TABLES, s, cii, ci, sectionIndex, 1005)          'tag on 04/04/2013
     End Sub
 
 End Module
