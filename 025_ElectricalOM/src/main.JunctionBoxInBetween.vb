@@ -213,7 +213,7 @@ Partial Public Class main
         If TypeOf TreeView1.SelectedNode Is ElectricalOMCommon.element Then
             _circuit = TreeView1.SelectedNode.Parent
             If _circuit Is Nothing Then Return
-            Dim g As Guid = __schematics_control._ptr_root.DisableRedraw
+            Dim jbRedrawToken As Guid = __schematics_control._ptr_root.DisableRedraw
             Dim _element As ElectricalOMCommon.element = CType(TreeView1.SelectedNode, ElectricalOMCommon.element)
             Dim _new_circuit As New ElectricalOMCommon.db
             _new_circuit.type = _element.type
@@ -307,7 +307,7 @@ Partial Public Class main
             EndUndo(tr)
             updatecalcs(False)
             isSave = "*"
-            __schematics_control._ptr_root.EnableRedraw(g, True)
+            __schematics_control._ptr_root.EnableRedraw(jbRedrawToken, True)
         End If
     End Sub
 

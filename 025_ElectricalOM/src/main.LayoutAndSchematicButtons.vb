@@ -174,7 +174,7 @@ Partial Public Class main
             ' DisableLayout returns a token that must be passed back to EnableLayout. Layout stays
             ' suspended while every device is raised again, and the document is redrawn once at
             ' the end.
-            Dim u As Guid = _schematics_control._ptr_root.DisableLayout()
+            Dim raiseLayoutToken As Guid = _schematics_control._ptr_root.DisableLayout()
             For Each db As db In MultiThreadDbs
                 If db.useCPD Then db.RaiseCPD()
                 If db.use_rcd Then db.RaiseRCD()
@@ -191,7 +191,7 @@ Partial Public Class main
                     End If
                 Next
             Next
-            _schematics_control._ptr_root.EnableLayout(u)
+            _schematics_control._ptr_root.EnableLayout(raiseLayoutToken)
             _schematics_control.ActiveDoc.Redraw(True)
             Me.Cursor = Cursors.Default
     End Sub

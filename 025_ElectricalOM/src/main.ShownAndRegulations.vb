@@ -46,7 +46,7 @@ Partial Public Class main
 
         ' The redraw token and the old flag value are captured before any change, so the exact
         ' prior state is restored below.
-        Dim s As Guid = _schematics_control._ptr_root.DisableRedraw()
+        Dim switchRedrawToken As Guid = _schematics_control._ptr_root.DisableRedraw()
         Dim old As Boolean = ElectricalOMCommon.Functions.SkipRaiseDrawConductor
         ElectricalOMCommon.Functions.SkipRaiseDrawConductor = True
         Try
@@ -62,7 +62,7 @@ Partial Public Class main
         End Try
         ' The Catch swallows every exception, so redraw and SkipRaiseDrawConductor are restored on
         ' both paths. Keep these two lines after the Try block.
-        _schematics_control._ptr_root.EnableRedraw(s, True)
+        _schematics_control._ptr_root.EnableRedraw(switchRedrawToken, True)
         ElectricalOMCommon.Functions.SkipRaiseDrawConductor = old
 
     End Sub
