@@ -25,13 +25,13 @@ Public Class ResizeSymbol
                 ' The key from DisableRedraw must be handed back to EnableRedraw. The Finally
                 ' block does that and ends the undo step even when _reshape throws, so the whole
                 ' click stays one undoable step.
-                Dim _key As Guid = _main._schematics_control._ptr_root.DisableRedraw()
-                Dim i As Integer = _main.BeginUndo("Resize figure", False, False)
+                Dim redrawToken As Guid = _main._schematics_control._ptr_root.DisableRedraw()
+                Dim resizeUndoGroup As Integer = _main.BeginUndo("Resize figure", False, False)
                 Try
                     _reshape(_main, sender)
                 Finally
-                    _main.EndUndo(i)
-                    _main._schematics_control._ptr_root.EnableRedraw(_key, True)
+                    _main.EndUndo(resizeUndoGroup)
+                    _main._schematics_control._ptr_root.EnableRedraw(redrawToken, True)
                 End Try
             End If
         End If
