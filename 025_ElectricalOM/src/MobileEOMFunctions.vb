@@ -1016,8 +1016,8 @@ Public Module MobileEOMFunctions
                         ' the layout.
                         For Each way_node As element In parent_db.Nodes
                             Dim circ As Schematics.Primitives.CircuitOM = way_node.ExtendedTag
-                            Dim q As Integer = CType(CType(parent_db.ExtendedTag, Schematics.Primitives.LayoutOM), Schematics.Primitives.ExposedGroupOM)._index_of(circ)
-                            If q >= 0 Then m._reset_connections_from_index(q)
+                            Dim circuitIndex As Integer = CType(CType(parent_db.ExtendedTag, Schematics.Primitives.LayoutOM), Schematics.Primitives.ExposedGroupOM)._index_of(circ)
+                            If circuitIndex >= 0 Then m._reset_connections_from_index(circuitIndex)
                         Next
                         element_node.ExtendedTag._undo_active = True
                         _main.ApplyWayRules(parent_db, False)
@@ -1088,8 +1088,8 @@ Public Module MobileEOMFunctions
             If Not supply_node.MobileInspectionItems.ContainsKey(XMLNode.Attribute("Type").Value) Then
                 supply_node.MobileInspectionItems.Add(XMLNode.Attribute("Type").Value, New List(Of InspectedItem))
             End If
-            Dim _dict As New Dictionary(Of String, InspectedItem)
-            Dim _dict2 As New Dictionary(Of InspectedItem, String)
+            Dim categoriesByNo As New Dictionary(Of String, InspectedItem)
+            Dim categoryNoByItem As New Dictionary(Of InspectedItem, String)
             If XMLNode.Element("InspectionItems") IsNot Nothing Then
                 For Each item As XElement In XMLNode.Element("InspectionItems").Elements
                     Dim insItem As New InspectedItem
@@ -1115,17 +1115,17 @@ Public Module MobileEOMFunctions
                     insItem.DescriptionEditable = CType(item.Attribute("DescriptionEditable").Value, Boolean)
                     ' Only the first category item for each number is kept as the target of the
                     ' category link.
-                    If CType(item.Attribute("IsCategoryItem").Value, Boolean) AndAlso Not _dict.ContainsKey(item.Attribute("No").Value) Then
-                        _dict.Add(item.Attribute("No").Value, insItem)
+                    If CType(item.Attribute("IsCategoryItem").Value, Boolean) AndAlso Not categoriesByNo.ContainsKey(item.Attribute("No").Value) Then
+                        categoriesByNo.Add(item.Attribute("No").Value, insItem)
                     End If
                     ' Category links are resolved after all items have been read, so a category
                     ' may appear after the items that refer to it.
-                    _dict2.Add(insItem, item.Attribute("CategoryNo").Value)
+                    categoryNoByItem.Add(insItem, item.Attribute("CategoryNo").Value)
                     supply_node.MobileInspectionItems(XMLNode.Attribute("Type").Value).Add(insItem)
                 Next
-                For Each item As InspectedItem In _dict2.Keys
-                    If _dict2(item).Length > 0 Then
-                        item.Category = _dict(_dict2(item))
+                For Each item As InspectedItem In categoryNoByItem.Keys
+                    If categoryNoByItem(item).Length > 0 Then
+                        item.Category = categoriesByNo(categoryNoByItem(item))
                     End If
                 Next
             End If
