@@ -1,4 +1,4 @@
-// Stand-in for DevExpress.XtraPrintingLinks.TreeViewLink, which the main program (025_ElectricalOM)
+// Stand-in for DevExpress.XtraPrintingLinks.TreeViewLink, which the main program (ElectricalOM)
 // prints its project tree with: the WinForms TreeView as shown (expanded nodes only), one line per
 // node, indented by level, with the node's image where the tree has an image list.
 using System.Drawing;

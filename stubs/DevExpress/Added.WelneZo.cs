@@ -1,4 +1,4 @@
-// Stand-in for members of the DevExpress suite that the UK forms (003_WelneZo) call: the rich text
+// Stand-in for members of the DevExpress suite that the UK forms (WelneZo) call: the rich text
 // editor's spell checker, open and save-as dialogs, and a tab page's image options.
 using System.Drawing;
 using System.Windows.Forms;
