@@ -220,19 +220,19 @@ Partial Public Class editsupply
                 End If
             End If
 
-            ' flag1 stops the nested TextChanged from the Zp write coming back to overwrite
+            ' phasePairGuard stops the nested TextChanged from the Zp write coming back to overwrite
             ' Isc3ph. That nested pass still updates Rp and Xp.
-            If sender Is TextBoxIsc3ph And flag1 = 0 Then
-                flag1 = 1
+            If sender Is TextBoxIsc3ph And phasePairGuard = 0 Then
+                phasePairGuard = 1
                 If Isc3ph > 0 Then
                     ' Zp = V / (1000 × Isc3ph), so 400 V and 16 give 0.025. A zero current leaves
                     ' Zp untouched.
                     TextBoxZp.Text = (myRound(getVoltsForImax() / (1000.0 * Isc3ph), 6))
                 End If
-                flag1 = 0
+                phasePairGuard = 0
                 Dim v As Double
                 ' In simplified mode at index 3, single-phase current is half the three-phase
-                ' current (16 gives 8). Ief follows it except on TT. flag1 is already cleared, so
+                ' current (16 gives 8). Ief follows it except on TT. phasePairGuard is already cleared, so
                 ' the write is handled as a fresh edit of TextBoxIsc1ph.
                 If RadioButtonSimplified.Checked AndAlso ComboBox4.SelectedIndex = 3 AndAlso Double.TryParse(TextBoxIsc3ph.Text, v) Then
                     TextBoxIsc1ph.Text = Math.Round(v / 2, 6)
@@ -241,12 +241,12 @@ Partial Public Class editsupply
                     End If
                 End If
             End If
-            If sender Is TextBoxZp And flag1 = 0 Then
-                flag1 = 1
+            If sender Is TextBoxZp And phasePairGuard = 0 Then
+                phasePairGuard = 1
                 If Zp > 0 Then
                     TextBoxIsc3ph.Text = (myRound(getVoltsForImax() / (1000.0 * Zp), 6))
                 End If
-                flag1 = 0
+                phasePairGuard = 0
                 Dim v As Double
                 If RadioButtonSimplified.Checked AndAlso ComboBox4.SelectedIndex = 3 AndAlso Double.TryParse(TextBoxIsc3ph.Text, v) Then
                     TextBoxIsc1ph.Text = Math.Round(v / 2, 6)
@@ -258,25 +258,25 @@ Partial Public Class editsupply
                     ButtonPfCalc_Click(Nothing, Nothing)
                 End If
             End If
-            If sender Is TextBoxIsc1ph And flag1 = 0 Then
-                flag1 = 1
+            If sender Is TextBoxIsc1ph And phasePairGuard = 0 Then
+                phasePairGuard = 1
                 If Isc1ph > 0 Then
                     TextBoxZpn.Text = (myRound(getVoltsForImaxLN() / (1000.0 * Isc1ph), 6))
                 End If
-                flag1 = 0
+                phasePairGuard = 0
                 Dim v As Double
                 If RadioButtonSimplified.Checked AndAlso ComboBox4.SelectedIndex = 3 AndAlso Double.TryParse(TextBoxIsc1ph.Text, v) Then
                     TextBoxIsc3ph.Text = Math.Round(v * 2, 6)
                     ButtonPfCalc_Click(Nothing, Nothing)
                 End If
             End If
-            If sender Is TextBoxZpn And flag1 = 0 Then
-                flag1 = 1
+            If sender Is TextBoxZpn And phasePairGuard = 0 Then
+                phasePairGuard = 1
                 If Zpn > 0 Then
                     TextBoxIsc1ph.Text = (myRound(getVoltsForImaxLN() / (1000.0 * Zpn), 6))
                 End If
 
-                flag1 = 0
+                phasePairGuard = 0
                 Dim v As Double
                 If RadioButtonSimplified.Checked AndAlso ComboBox4.SelectedIndex = 3 AndAlso Double.TryParse(TextBoxIsc1ph.Text, v) Then
                     TextBoxIsc3ph.Text = Math.Round(v * 2, 6)
@@ -286,24 +286,24 @@ Partial Public Class editsupply
 
             ' When bonded to the main earth terminal, Ief and Ze are not derived from each other.
             If Not ComboBox2.SelectedIndex = 1 Then
-                ' flag2 guards the earth pair separately from flag1, so a phase update and an
+                ' earthPairGuard guards the earth pair separately from phasePairGuard, so a phase update and an
                 ' earth update do not block each other.
-                If sender Is TextBoxIef And flag2 = 0 Then
-                    flag2 = 1
+                If sender Is TextBoxIef And earthPairGuard = 0 Then
+                    earthPairGuard = 1
                     If Ief > 0 Then
                         TextBoxZe.Text = (myRound(getVoltsForImaxLN() / (1000.0 * Ief), 6))
                     End If
-                    flag2 = 0
+                    earthPairGuard = 0
                     If RadioButtonSimplified.Checked AndAlso ComboBox4.SelectedIndex = 3 Then
                         ButtonPfCalc_Click(Nothing, Nothing)
                     End If
                 End If
-                If sender Is TextBoxZe And flag2 = 0 Then
-                    flag2 = 1
+                If sender Is TextBoxZe And earthPairGuard = 0 Then
+                    earthPairGuard = 1
                     If Ze > 0 Then
                         TextBoxIef.Text = (myRound(getVoltsForImaxLN() / (1000.0 * Ze), 6))
                     End If
-                    flag2 = 0
+                    earthPairGuard = 0
                     If RadioButtonSimplified.Checked AndAlso ComboBox4.SelectedIndex = 3 Then
                         ButtonPfCalc_Click(Nothing, Nothing)
                     End If

@@ -68,8 +68,8 @@ Partial Public Class editsupply
     Private Xef As Double = 0
     Private interClose As Boolean = False
     Private okcancelClicked As Boolean = False
-    Private flag1 As Integer = 0
-    Private flag2 As Integer = 0
+    Private phasePairGuard As Integer = 0
+    Private earthPairGuard As Integer = 0
     Private UnderChangeVolds As Boolean = False
     Private prev_system As Integer = -1
     Private underTransformerCalc As Boolean = False
