@@ -3,9 +3,9 @@ Imports System.ComponentModel
 Public Class ArcFlashAnalysisReport
 
     Private Sub Detail_BeforePrint(sender As Object, e As ComponentModel.CancelEventArgs) Handles Detail.BeforePrint
-        Dim Value1 As Object = GetCurrentRow()
-        If Value1 IsNot Nothing Then
-            r = Value1.Row
+        Dim rowView As Object = GetCurrentRow()
+        If rowView IsNot Nothing Then
+            r = rowView.Row
             If r IsNot Nothing Then
                 ' RiskColor must hold a non-null integer ARGB value; only the rank cell is tinted.
                 XrTableCell2.BackColor = Drawing.Color.FromArgb(CInt(r("RiskColor")))
@@ -19,9 +19,9 @@ Public Class ArcFlashAnalysisReport
     Dim r As DataRow
     Dim color As Drawing.Color
     Private Sub XrTableCell17_BeforePrint(sender As Object, e As ComponentModel.CancelEventArgs) Handles XrTableCell17.BeforePrint
-        Dim Value1 As Object = GetCurrentRow()
-        If Value1 IsNot Nothing Then
-            r = Value1.Row
+        Dim rowView As Object = GetCurrentRow()
+        If rowView IsNot Nothing Then
+            r = rowView.Row
             If r IsNot Nothing Then
                 ' Label and value cells hide together, so null or empty RText leaves no
                 ' half-filled row.
@@ -32,9 +32,9 @@ Public Class ArcFlashAnalysisReport
     End Sub
 
     Private Sub XrTableCell19_BeforePrint(sender As Object, e As ComponentModel.CancelEventArgs) Handles XrTableCell19.BeforePrint
-        Dim Value1 As Object = GetCurrentRow()
-        If Value1 IsNot Nothing Then
-            r = Value1.Row
+        Dim rowView As Object = GetCurrentRow()
+        If rowView IsNot Nothing Then
+            r = rowView.Row
             If r IsNot Nothing Then
                 ' Same rule for limited approach, keyed on LText.
                 XrTableCell20.Visible = r("LText").ToString.Length > 0
