@@ -66,15 +66,15 @@ Partial Module CustomReportInitializer
         Dim CustomizedCostsAggregate As New Hashtable
         Dim idx As Integer = 0
         For Each row As Hashtable In CustomReportInitializer.CustomizedCosts
-            Dim ht1 As New Hashtable
+            Dim quantityRow As New Hashtable
             ' Keys carry the 1-based position, so rows with the same name are never merged: two
             ' "Labour" rows become "1.Labour" and "2.Labour".
-            CustomizedCostsAggregate.Add(CStr(idx + 1) & "." & row("name"), ht1)
-            ht1.Add("name", row("name"))
-            ht1.Add("Quantity", 1)
-            ht1.Add("PartNo", "-")
-            ht1.Add("Cost", row("cost"))
-            ht1.Add("Index", idx)
+            CustomizedCostsAggregate.Add(CStr(idx + 1) & "." & row("name"), quantityRow)
+            quantityRow.Add("name", row("name"))
+            quantityRow.Add("Quantity", 1)
+            quantityRow.Add("PartNo", "-")
+            quantityRow.Add("Cost", row("cost"))
+            quantityRow.Add("Index", idx)
             idx += 1
         Next
 
@@ -93,13 +93,13 @@ Partial Module CustomReportInitializer
                 If IconsAggregate.ContainsKey(text) Then
                     IconsAggregate(text)("Quantity") += 1
                 Else
-                    Dim ht1 As New Hashtable
-                    IconsAggregate.Add(text, ht1)
-                    ht1.Add("name", shape._label_one.TextString)
-                    ht1.Add("Quantity", 1)
-                    ht1.Add("PartNo", "-")
-                    ht1.Add("Cost", shape.Properties("Price"))
-                    ht1.Add("Index", idx)
+                    Dim quantityRow As New Hashtable
+                    IconsAggregate.Add(text, quantityRow)
+                    quantityRow.Add("name", shape._label_one.TextString)
+                    quantityRow.Add("Quantity", 1)
+                    quantityRow.Add("PartNo", "-")
+                    quantityRow.Add("Cost", shape.Properties("Price"))
+                    quantityRow.Add("Index", idx)
                     ' Only new rows advance the index, so symbol indices are always contiguous
                     ' from 0.
                     idx += 1
@@ -117,14 +117,14 @@ Partial Module CustomReportInitializer
                 ' Only rows flagged for the report are kept. idx counts only those, so their key
                 ' prefixes run without gaps.
                 If row("report") Then
-                    Dim ht1 As New Hashtable
-                    MiscAggregate.Add(CStr(idx + 1) & "." & row("name"), ht1)
-                    ht1.Add("name", row("name"))
-                    ht1.Add("Quantity", row("quantity"))
-                    ht1.Add("PartNo", row("partno"))
-                    ht1.Add("Unit", row("unit"))
-                    ht1.Add("Cost", row("price"))
-                    ht1.Add("Index", idx)
+                    Dim quantityRow As New Hashtable
+                    MiscAggregate.Add(CStr(idx + 1) & "." & row("name"), quantityRow)
+                    quantityRow.Add("name", row("name"))
+                    quantityRow.Add("Quantity", row("quantity"))
+                    quantityRow.Add("PartNo", row("partno"))
+                    quantityRow.Add("Unit", row("unit"))
+                    quantityRow.Add("Cost", row("price"))
+                    quantityRow.Add("Index", idx)
                     idx += 1
                 End If
             Next
@@ -179,14 +179,14 @@ Partial Module CustomReportInitializer
         Dim CustomizedCostsAggregate As New Hashtable
         Dim idx As Integer = 0
         For Each row As Hashtable In CustomReportInitializer.CustomizedCosts
-            Dim ht1 As New Hashtable
-            CustomizedCostsAggregate.Add(CStr(idx + 1) & "." & row("name"), ht1)
-            ht1.Add("name", row("name"))
-            ht1.Add("Quantity", 1)
-            ht1.Add("PartNo", "-")
-            ht1.Add("Cost", row("cost"))
-            ht1.Add("Index", idx)
-            ht1.Add("EquipmentType", row("EquipmentType"))
+            Dim quantityRow As New Hashtable
+            CustomizedCostsAggregate.Add(CStr(idx + 1) & "." & row("name"), quantityRow)
+            quantityRow.Add("name", row("name"))
+            quantityRow.Add("Quantity", 1)
+            quantityRow.Add("PartNo", "-")
+            quantityRow.Add("Cost", row("cost"))
+            quantityRow.Add("Index", idx)
+            quantityRow.Add("EquipmentType", row("EquipmentType"))
             idx += 1
         Next
 
@@ -200,13 +200,13 @@ Partial Module CustomReportInitializer
                 If IconsAggregate.ContainsKey(text) Then
                     IconsAggregate(text)("Quantity") += 1
                 Else
-                    Dim ht1 As New Hashtable
-                    IconsAggregate.Add(text, ht1)
-                    ht1.Add("name", shape._label_one.TextString)
-                    ht1.Add("Quantity", 1)
-                    ht1.Add("PartNo", "-")
-                    ht1.Add("Cost", shape.Properties("Price"))
-                    ht1.Add("Index", idx)
+                    Dim quantityRow As New Hashtable
+                    IconsAggregate.Add(text, quantityRow)
+                    quantityRow.Add("name", shape._label_one.TextString)
+                    quantityRow.Add("Quantity", 1)
+                    quantityRow.Add("PartNo", "-")
+                    quantityRow.Add("Cost", shape.Properties("Price"))
+                    quantityRow.Add("Index", idx)
                     idx += 1
                 End If
             End If
@@ -220,16 +220,16 @@ Partial Module CustomReportInitializer
 
             For Each row As Hashtable In CustomReportInitializer.MiscCosts
                 If row("report") Then
-                    Dim ht1 As New Hashtable
-                    MiscAggregate.Add(CStr(idx + 1) & "." & row("name"), ht1)
-                    ht1.Add("name", row("name"))
-                    ht1.Add("Quantity", row("quantity"))
-                    ht1.Add("PartNo", row("partno"))
-                    ht1.Add("EquipmentType", row("eqtype"))
+                    Dim quantityRow As New Hashtable
+                    MiscAggregate.Add(CStr(idx + 1) & "." & row("name"), quantityRow)
+                    quantityRow.Add("name", row("name"))
+                    quantityRow.Add("Quantity", row("quantity"))
+                    quantityRow.Add("PartNo", row("partno"))
+                    quantityRow.Add("EquipmentType", row("eqtype"))
 
-                    ht1.Add("Unit", row("unit"))
-                    ht1.Add("Cost", row("price"))
-                    ht1.Add("Index", idx)
+                    quantityRow.Add("Unit", row("unit"))
+                    quantityRow.Add("Cost", row("price"))
+                    quantityRow.Add("Index", idx)
                     idx += 1
                 End If
             Next
