@@ -22,7 +22,7 @@ Partial Module Functions
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         g.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
         Dim position As Integer = 0 : Dim multiply_factor As Integer = 1
-        Dim yPositionConstant As Double = 0 : Dim temp2 As Double = min_time
+        Dim yPositionConstant As Double = 0 : Dim decadeTime As Double = min_time
         ' Nine lines per decade plus the top decade line. For yFactor 5 that is 46 lines.
         For position = 1 To (yFactor * 10) - yFactor + 1
             Dim x1 As Integer = left : Dim x2 As Integer = left + width
@@ -30,7 +30,7 @@ Partial Module Functions
             ' At 10 the step count restarts at 1 and the base moves up one decade height.
             If multiply_factor = 10 Then
                 yPositionConstant += height / yFactor
-                multiply_factor = 1 : temp2 *= 10 'schma leptwn
+                multiply_factor = 1 : decadeTime *= 10 'schma leptwn
             End If
             ' The y axis grows upward from the bottom edge. Step m within a decade sits log10(m)
             ' of a decade height above the decade line.
@@ -40,12 +40,12 @@ Partial Module Functions
                 Dim pBackgroundHorizontal As New Drawing2D.GraphicsPath
                 pBackgroundHorizontal.AddLine(New PointF(x1 - 5, y1), New PointF(x2, y1))
                 listOfAxisPathsBackground.Add(pBackgroundHorizontal)
-                If temp2 >= 1000 Then
-                    g.DrawString((temp2 / 1000) & "k", labelFont, Brushes.Black, x1 - 35, y1 - 10)
-                ElseIf temp2 <= 0.001 Then
-                    g.DrawString((temp2 * 1000) & "m", labelFont, Brushes.Black, x1 - 35, y1 - 10)
+                If decadeTime >= 1000 Then
+                    g.DrawString((decadeTime / 1000) & "k", labelFont, Brushes.Black, x1 - 35, y1 - 10)
+                ElseIf decadeTime <= 0.001 Then
+                    g.DrawString((decadeTime * 1000) & "m", labelFont, Brushes.Black, x1 - 35, y1 - 10)
                 Else
-                    g.DrawString(temp2, labelFont, Brushes.Black, x1 - 35, y1 - 10)
+                    g.DrawString(decadeTime, labelFont, Brushes.Black, x1 - 35, y1 - 10)
                 End If
             Else
                 ' Positions 13 and 23 get dashed lines with fixed labels 0.4 and 5. Position 13 is
@@ -71,7 +71,7 @@ Partial Module Functions
             multiply_factor += 1
         Next
         yPositionConstant = 0 : multiply_factor = 1
-        Dim temp As Double = min_ampere
+        Dim decadeAmpere As Double = min_ampere
 
         For position = 1 To (xFactor * 10) - xFactor + 1
             Dim x As Integer
@@ -80,7 +80,7 @@ Partial Module Functions
                 ' yPositionConstant is reused here as the horizontal decade offset.
                 yPositionConstant += width / xFactor
                 multiply_factor = 1
-                temp *= 10 'for grid lines
+                decadeAmpere *= 10 'for grid lines
             End If
 
             x = left + (Math.Log10(multiply_factor) * width / xFactor + yPositionConstant)
@@ -89,15 +89,15 @@ Partial Module Functions
                 Dim pBackgroundVertical As New Drawing2D.GraphicsPath
                 pBackgroundVertical.AddLine(New PointF(x, y2 + 5), New PointF(x, y1))
                 listOfAxisPathsBackground.Add(pBackgroundVertical)
-                If temp >= 100000000 Then
-                    g.DrawString((temp / 100000000) & "M", labelFont, Brushes.Black, x - 5, y2 + 10)
-                ElseIf temp >= 100000 Then
-                    g.DrawString((temp / 100000) & "k", labelFont, Brushes.Black, x - 5, y2 + 10)
+                If decadeAmpere >= 100000000 Then
+                    g.DrawString((decadeAmpere / 100000000) & "M", labelFont, Brushes.Black, x - 5, y2 + 10)
+                ElseIf decadeAmpere >= 100000 Then
+                    g.DrawString((decadeAmpere / 100000) & "k", labelFont, Brushes.Black, x - 5, y2 + 10)
                 Else
                     ' Ampere values on this axis are 100 times the labelled value, so labels
                     ' divide by 100. The k and M cases do the same: 100000 shows 1k and 100000000
                     ' shows 1M.
-                    g.DrawString(temp / 100, labelFont, Brushes.Black, x - 5, y2 + 10)
+                    g.DrawString(decadeAmpere / 100, labelFont, Brushes.Black, x - 5, y2 + 10)
                 End If
             Else
                 Dim p As New Drawing2D.GraphicsPath()
