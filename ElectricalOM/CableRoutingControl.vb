@@ -148,32 +148,32 @@ Public Class CableRoutingControl
     Private Sub ButtonUp_Click(sender As Object, e As EventArgs) Handles ButtonUp.Click
         If dg.SelectedRows.Count > 0 AndAlso dg.SelectedRows(0).Index > 0 Then
             Dim i As Integer = dg.SelectedRows(0).Index
-            Dim r1 As DataGridViewRow = dg.SelectedRows(0)
-            Dim r2 As DataGridViewRow = dg.Rows(dg.SelectedRows(0).Index - 1)
+            Dim movedRow As DataGridViewRow = dg.SelectedRows(0)
+            Dim neighbourRow As DataGridViewRow = dg.Rows(dg.SelectedRows(0).Index - 1)
             ' Both rows are removed before inserting, so the indexes i-1 and i refer to the list
             ' without them.
-            dg.Rows.Remove(r1)
-            dg.Rows.Remove(r2)
-            dg.Rows.Insert(i - 1, r1)
-            dg.Rows.Insert(i, r2)
+            dg.Rows.Remove(movedRow)
+            dg.Rows.Remove(neighbourRow)
+            dg.Rows.Insert(i - 1, movedRow)
+            dg.Rows.Insert(i, neighbourRow)
             dg.ClearSelection()
             ' Reselecting the moved row lets repeated clicks keep moving it. Order does not change
             ' the total, so there is no refresh.
-            r1.Selected = True
+            movedRow.Selected = True
         End If
     End Sub
 
     Private Sub ButtonDown_Click(sender As Object, e As EventArgs) Handles ButtonDown.Click
         If dg.SelectedRows.Count > 0 AndAlso dg.SelectedRows(0).Index >= 0 AndAlso dg.SelectedRows(0).Index < dg.Rows.Count - 1 Then
             Dim i As Integer = dg.SelectedRows(0).Index
-            Dim r1 As DataGridViewRow = dg.SelectedRows(0)
-            Dim r2 As DataGridViewRow = dg.Rows(dg.SelectedRows(0).Index + 1)
-            dg.Rows.Remove(r1)
-            dg.Rows.Remove(r2)
-            dg.Rows.Insert(i, r2)
-            dg.Rows.Insert(i + 1, r1)
+            Dim movedRow As DataGridViewRow = dg.SelectedRows(0)
+            Dim neighbourRow As DataGridViewRow = dg.Rows(dg.SelectedRows(0).Index + 1)
+            dg.Rows.Remove(movedRow)
+            dg.Rows.Remove(neighbourRow)
+            dg.Rows.Insert(i, neighbourRow)
+            dg.Rows.Insert(i + 1, movedRow)
             dg.ClearSelection()
-            r1.Selected = True
+            movedRow.Selected = True
         End If
     End Sub
     Public Sub refreshDescr()
