@@ -1230,12 +1230,12 @@ Module FTimportFunctions
                 End If
             Next
         End If
-        Dim array As ArrayList = DicCableIDArray(eom.CableActualCode)
+        Dim cableSizes As ArrayList = DicCableIDArray(eom.CableActualCode)
 
         ' Indexes left from an earlier cable are reset to 0 when they fall outside this cable's
         ' list.
-        If array.Count <= eom.s1_index Then eom.s1_index = 0
-        If array.Count <= eom.s2_index Then eom.s2_index = 0
+        If cableSizes.Count <= eom.s1_index Then eom.s1_index = 0
+        If cableSizes.Count <= eom.s2_index Then eom.s2_index = 0
         Dim includeCPC As Boolean = False
         Dim isTrunking As Boolean = False
         Dim isConduit As Boolean = False
@@ -1313,7 +1313,7 @@ Module FTimportFunctions
         End If
         If ConductorLiveSizev.Length > 0 AndAlso IsNumeric(ConductorLiveSizev) Then
             eom.s1 = CDbl(ConductorLiveSizev)
-            eom.s1_index = array.IndexOf(eom.s1)
+            eom.s1_index = cableSizes.IndexOf(eom.s1)
             If eom.SPD Then
                 eom.SPDSettings.ConductorSize = eom.s1
             End If
@@ -1333,7 +1333,7 @@ Module FTimportFunctions
         End If
         If ConductorCPCSizev.Length > 0 AndAlso IsNumeric(ConductorCPCSizev) Then
             eom.s2 = CDbl(ConductorCPCSizev)
-            eom.s2_index = array.IndexOf(eom.s2)
+            eom.s2_index = cableSizes.IndexOf(eom.s2)
             ' On an armoured cable, a CPC size missing from the list means the armour is the CPC.
             ' Otherwise an armoured cable with a separate conductor records both. Parallel CPCs
             ' are set only in this second case.
