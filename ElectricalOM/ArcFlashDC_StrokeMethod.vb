@@ -56,11 +56,11 @@ Public Class ArcFlashDC_StrokeMethod
       .G = TextBoxExG.Text
       Dim s As String = ""
       Dim col As Color
-      Dim bb As Boolean
+      Dim isDanger As Boolean
       ' The energy level text and back colour shown below come from s and col after this call.
-      Dim dd = .cal(s, col, .Incident_Energy(Nothing), bb)
+      Dim energyCal = .cal(s, col, .Incident_Energy(Nothing), isDanger)
 
-      Me.TextBoxWorstCal.Text = Math.Round(dd, 2)
+      Me.TextBoxWorstCal.Text = Math.Round(energyCal, 2)
       Me.TextBoxExCB.Text = Math.Round(.Flash_Protection_Boundary(0, 0))
       Me.TextBoxIarc.Text = Math.Round(.Ia_arcing_current(False), 2)
 
