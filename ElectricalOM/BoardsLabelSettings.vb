@@ -52,8 +52,8 @@ Public Class BoardsLabelSettings
         For Each pinfo As PropertyInfo In _main.ProjectData.BoardLabelSettings.GetType().GetProperties()
             If pinfo.CanRead Then
                 If pinfo.CanWrite Then
-                    Dim temp = CheckedListBox1.Items.Add(BoardLabelInfo.ProperyName(pinfo.Name), pinfo.GetValue(_main.ProjectData.BoardLabelSettings))
-                    DicPropertyInfoValue.Add(pinfo, temp)
+                    Dim itemIndex = CheckedListBox1.Items.Add(BoardLabelInfo.ProperyName(pinfo.Name), pinfo.GetValue(_main.ProjectData.BoardLabelSettings))
+                    DicPropertyInfoValue.Add(pinfo, itemIndex)
                     DicAbbreviations.Add(pinfo.Name, _main.ProjectData.BoardLabelSettings.Abbreviations(pinfo.Name))
                     ' Maps each combo index to its property name, so the text box can find the
                     ' abbreviation to show and edit.
