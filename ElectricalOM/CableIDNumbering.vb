@@ -177,15 +177,15 @@ Public Class CableIDNumbering
                 LabelSampleFC.Text = s
                 Exit Sub
             End If
-            Dim b As Boolean = False
+            Dim numberingEnabled As Boolean = False
             ' db elements need distribution numbering enabled, and all other elements need final
             ' circuit numbering enabled.
             If TypeOf el Is ElectricalOMCommon.db AndAlso CheckBoxEnableDB.Checked Then
-                b = True
+                numberingEnabled = True
             ElseIf Not TypeOf el Is ElectricalOMCommon.db AndAlso CheckBoxEnableFC.Checked Then
-                b = True
+                numberingEnabled = True
             End If
-            If b Then
+            If numberingEnabled Then
                 ' An empty result leaves the element's existing CableID as it is.
                 If Not s Is Nothing AndAlso s.Length > 0 Then
                     If Not out_string Is Nothing Then
