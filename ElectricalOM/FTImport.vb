@@ -78,7 +78,7 @@ Public Class FTImport
     Public Sub AddDb(_main As main, ByVal to_node As Tree.TreeNode, ByVal copy As db, ByRef nodes As List(Of element))
         ' The board is copied recursively into the project tree under to_node. Every inserted node
         ' is added to nodes so the caller can run layout on each one afterwards.
-        Dim tmp As Tree.TreeNode = _main.copy_db(copy, False, False, False, True, Nothing, False, Nothing, Nothing, Nothing, 0)
+        Dim newBoard As Tree.TreeNode = _main.copy_db(copy, False, False, False, True, Nothing, False, Nothing, Nothing, Nothing, 0)
         Dim dis As Object = Nothing
         Dim _g As PelmeRa.Primitives.LayoutOM = Nothing
 
@@ -94,22 +94,22 @@ Public Class FTImport
         ' recursive call replaces it with one showing that board's prefix.
         If Functions._MainForm.SplashScreenManager1.IsSplashFormVisible Then Functions._MainForm.SplashScreenManager1.CloseWaitForm()
         Functions._MainForm.SplashScreenManager1.ShowWaitForm()
-        Functions._MainForm.SplashScreenManager1.SetWaitFormDescription(CType(tmp, element)._PlanPrefix)
+        Functions._MainForm.SplashScreenManager1.SetWaitFormDescription(CType(newBoard, element)._PlanPrefix)
 
-        to_node.Nodes.Add(tmp)
-        nodes.Add(tmp)
+        to_node.Nodes.Add(newBoard)
+        nodes.Add(newBoard)
 
-        CType(tmp, db).InitLoads()
-        FTimportFunctions.MakeDBCompacted(CType(tmp, db))
+        CType(newBoard, db).InitLoads()
+        FTimportFunctions.MakeDBCompacted(CType(newBoard, db))
 
         ' The project's RCD backup option is set before ApplyCalcs runs on the copy.
-        CType(tmp, element)._RCD_Backup = _main.Options.CheckBoxRCDBackUp.Checked
-        PDimportFunctions.ApplyCalcs(tmp, _main, True, False, False)
+        CType(newBoard, element)._RCD_Backup = _main.Options.CheckBoxRCDBackUp.Checked
+        PDimportFunctions.ApplyCalcs(newBoard, _main, True, False, False)
 
         ' Only the first mobile test is bound to the element and flagged as the board row.
-        If CType(tmp, element).MobileEOM_Test IsNot Nothing AndAlso CType(tmp, element).MobileEOM_Test.Count > 0 Then
-            CType(tmp, element).MobileEOM_Test(0).SetAssignment(CType(tmp, element))
-            CType(tmp, element).MobileEOM_Test(0).SetDBRow(True)
+        If CType(newBoard, element).MobileEOM_Test IsNot Nothing AndAlso CType(newBoard, element).MobileEOM_Test.Count > 0 Then
+            CType(newBoard, element).MobileEOM_Test(0).SetAssignment(CType(newBoard, element))
+            CType(newBoard, element).MobileEOM_Test(0).SetDBRow(True)
         End If
 
 
@@ -117,10 +117,10 @@ Public Class FTImport
         ' with the copy as their target, which keeps the hierarchy.
         For Each child As Tree.TreeNode In copy.Nodes
             If TypeOf child Is db Then
-                AddDb(_main, tmp, child, nodes)
+                AddDb(_main, newBoard, child, nodes)
             Else
                 Dim node As element = _main.copy_any(child, False, False)
-                CType(tmp, db).Nodes.Add(node)
+                CType(newBoard, db).Nodes.Add(node)
 
                 node._RCD_Backup = _main.Options.CheckBoxRCDBackUp.Checked
 
@@ -888,7 +888,7 @@ Public Class FTImport
                                         eicr.P3_I_NextInspection = MobileEOMFunctions.getValueForTest(Page3, "NextTestInterval") & NextInspectionYearMonth
                                         FTimportFunctions.setEICR_Page3(c, Page3)
                                         If FTimportFunctions.xEICRRecommendations.ContainsKey(ele.Element("CertificateDetailID").Value) Then
-                                            Dim tmp As New List(Of DBObservation)
+                                            Dim observations As New List(Of DBObservation)
                                             For Each x In FTimportFunctions.xEICRRecommendations(ele.Element("CertificateDetailID").Value)
                                                 Dim item As DBObservation = New DBObservation
                                                 item._Ref = eicr
@@ -907,13 +907,13 @@ Public Class FTImport
                                                     item.ClassificationCode = "FI"
                                                 End If
                                                 If CBool(MobileEOMFunctions.getValueForTest(x, "FIR")) Then item.ClassificationCode = "FI"
-                                                tmp.Add(item)
+                                                observations.Add(item)
                                             Next
 
                                             ' Observations are ordered by ItemNo before they are
                                             ' added to the report.
-                                            If tmp.Count > 1 Then
-                                                tmp.Sort(Function(a As DBObservation, b As DBObservation) As Integer
+                                            If observations.Count > 1 Then
+                                                observations.Sort(Function(a As DBObservation, b As DBObservation) As Integer
                                                              If a.ItemNo > b.ItemNo Then
                                                                  Return 1
 
@@ -925,7 +925,7 @@ Public Class FTImport
 
                                                          End Function)
                                             End If
-                                            For Each x In tmp
+                                            For Each x In observations
                                                 eicr.Observations.Add(x)
                                             Next
                                         End If
