@@ -150,7 +150,7 @@ Partial Module Functions
         Dim parent As String = ""
         Dim parent_small As String = ""
         Dim cont As New Hashtable
-        Dim tmp As Boolean = True
+        Dim keepClimbing As Boolean = True
         Dim PE As Tree.TreeNode = Nothing
 
         Dim direction As String = "A"
@@ -165,24 +165,24 @@ Partial Module Functions
                 Dim index = element.Index
             Else
                 PE = element.ParentForSchedules
-                tmp = False
+                keepClimbing = False
 
             End If
         Else
-            tmp = False
+            keepClimbing = False
         End If
         ' Walks up from the element's schedule parent one board at a time. The first board that
         ' supplies residual-current protection ends the walk, and the earlier branches take
         ' priority over the later ones. The supply or the root also ends the walk.
-        While tmp
+        While keepClimbing
             ' Every node reached here is below the supply, so it must be a db.
             Dim db As db = PE
             ' An isolated transformer, or a UPS with transformer details, stops the search, so
             ' protection above it is never taken.
             If db.TransformerIsolated AndAlso db.IsTransformer Then
-                tmp = False
+                keepClimbing = False
             ElseIf db._TransformerDetails AndAlso db.IsUPS Then
-                tmp = False
+                keepClimbing = False
             ElseIf db.useIncomerEarth Then 'incomer rcd
                 idn = db.IncomerIDn_RCD
                 RCDType = db.incomer_rcd_classification_type
@@ -200,7 +200,7 @@ Partial Module Functions
                 End If
                 PARENT_RCD_PROTECTION = True
                 parent_small = db.Description
-                tmp = False
+                keepClimbing = False
             ElseIf Not db.HideConductor AndAlso db.useIncomerSC AndAlso db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer) > 0 AndAlso (calcRCDTimeMCCBTTIncomer(db, Ief, time) < 10000) Then 'incomer
                 idn = db.DeviceInIncomerSC.IDn_RCD(db.DeviceSettingsIncomer)
                 RCDType = db._rcbo_type_incomer
@@ -213,7 +213,7 @@ Partial Module Functions
                 End If
                 PARENT_RCD_PROTECTION = True
                 parent_small = db.Description
-                tmp = False
+                keepClimbing = False
 
 
             ElseIf db.HideConductor AndAlso db.use_rcd Then
@@ -233,7 +233,7 @@ Partial Module Functions
                 End If
                 PARENT_RCD_PROTECTION = True
                 parent_small = db.Description
-                tmp = False
+                keepClimbing = False
 
             ElseIf db.HideConductor AndAlso db.useCPD AndAlso db.DeviceInSC.IDn_RCD(db.DeviceSettings) > 0 AndAlso (calcRCDTimeMCCBTT(db, Ief, time) < 10000) Then
 
@@ -248,11 +248,11 @@ Partial Module Functions
                 End If
                 PARENT_RCD_PROTECTION = True
                 parent_small = db.Description
-                tmp = False
+                keepClimbing = False
 
             ElseIf db.UseLocalEarth AndAlso db.IsolatedLocalEarth Then
 
-                tmp = False
+                keepClimbing = False
 
             ElseIf db.use_rcd Then
                 idn = db.IDn_RCD
@@ -272,7 +272,7 @@ Partial Module Functions
                     direction = "B"
                 End If
                 parent_small = db.Description
-                tmp = False
+                keepClimbing = False
 
             ElseIf db.DeviceInSC.IDn_RCD(db.DeviceSettings) > 0 AndAlso db.useCPD Then
                 idn = db.DeviceInSC.IDn_RCD(db.DeviceSettings)
@@ -286,7 +286,7 @@ Partial Module Functions
                 End If
 
                 parent_small = db.Description
-                tmp = False
+                keepClimbing = False
             Else
                 ' "B" marks a result found above the first board tried. "A" is kept only when the
                 ' element's direct parent supplied it.
@@ -297,11 +297,11 @@ Partial Module Functions
                         PE = PE.Parent
                     Else
                         PE = PE.Parent
-                        tmp = False
+                        keepClimbing = False
                     End If
                 Else
                     PE = PE.Parent
-                    tmp = False
+                    keepClimbing = False
                 End If
             End If
         End While
