@@ -421,9 +421,9 @@ Public Class DiscriminationStudyControl
 
                 'upstream elements
                 If Not currNode.Parent Is Nothing AndAlso currNode.Parent.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.supply Then
-                    Dim tmp As ElectricalOMCommon.supply = CType(currNode.Parent, ElectricalOMCommon.supply)
+                    Dim parentSupply As ElectricalOMCommon.supply = CType(currNode.Parent, ElectricalOMCommon.supply)
                     'we must define this in order to call later getdeviceupstream, devicestream etc
-                    tmp.UpstreamVoltageStepForSelectivity = _element.getVoltStep(tmp)
+                    parentSupply.UpstreamVoltageStepForSelectivity = _element.getVoltStep(parentSupply)
                     ' A supply parent is always the first entry and ends the walk. Its voltage
                     ' step is set before insertion.
                     arr.Insert(0, currNode.Parent)
