@@ -22,7 +22,6 @@ Public Class InstallationMethodSelector
         Categories.Clear()
         CableConditionsIndex.Clear()
         _Phase = phase
-        Dim tmp As List(Of Integer) = New List(Of Integer)
 
         For Each key As Integer In cables.Keys
             If _CableCodes.Contains(cables(key)("code")) Then
