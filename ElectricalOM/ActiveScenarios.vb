@@ -89,7 +89,7 @@ Public Class ActiveScenarios
             End If
             For Each el As ElectricalOMCommon.element In db.Nodes
                 If el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.TypeFC Then
-                    With CType(el, ElectricalOMCommon.element)
+                    With el
                         ' Circuits that are spare or PFC are skipped here, as in the final circuit grid.
                         If Not (.TypeElement.IsPFC Or .TypeElement.IsSpare) Then
                             If a.ElementsActiveState.ContainsKey(.Name) Then
@@ -121,7 +121,7 @@ Public Class ActiveScenarios
             DataGridViewFCs.Rows.Clear()
             For Each fc As element In db.Nodes
                 If fc.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.TypeFC Then
-                    With CType(fc, element)
+                    With fc
                         ' Circuits that are spare or PFC are not shown. Shown circuits missing
                         ' from the scenario are added with their current saved state.
                         If Not (.TypeElement.IsPFC Or .TypeElement.IsSpare) Then
