@@ -363,38 +363,38 @@ Partial Module Functions
     Public Function getBSENMaxTime_VELROTEC16(ByVal element As element) As Double
         Dim time As Double = 5
         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.Element Then
-            If CType(element, element).type = 1 Then
+            If element.type = 1 Then
                 ' Socket/cooker final circuits always get 0.4 s, whatever their protection.
-                If CType(element, element).TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.CookingApplianceWithSocket Then 'socket/cooker
+                If element.TypeElement.DiversityCategory = Data.FinalCircuits.FinalCircuitType.EnumDiversityCategories.CookingApplianceWithSocket Then 'socket/cooker
                     Return 0.4
-                ElseIf CType(element, element).use_rcd Then
+                ElseIf element.use_rcd Then
                     ' IDn_RCD between 10 and 30 inclusive gives 0.4 s; 100 gives the 5 s default.
-                    If CType(element, element).IDn_RCD >= 10 And CType(element, element).IDn_RCD <= 30 Then
+                    If element.IDn_RCD >= 10 And element.IDn_RCD <= 30 Then
                         Return 0.4
                     End If
-                ElseIf CType(element, element).useCPD Then
-                    If CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) >= 10 And CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) <= 30 Then
+                ElseIf element.useCPD Then
+                    If element.DeviceInSC.IDn_RCD(element.DeviceSettings) >= 10 And element.DeviceInSC.IDn_RCD(element.DeviceSettings) <= 30 Then
                         Return 0.4
                     End If
                 End If
             Else
                 If element.use_rcd Then
-                    If CType(element, element).IDn_RCD >= 10 And CType(element, element).IDn_RCD <= 30 Then
+                    If element.IDn_RCD >= 10 And element.IDn_RCD <= 30 Then
                         Return 0.4
                     End If
                 ElseIf element.useCPD Then
-                    If CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) >= 10 And CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) <= 30 Then
+                    If element.DeviceInSC.IDn_RCD(element.DeviceSettings) >= 10 And element.DeviceInSC.IDn_RCD(element.DeviceSettings) <= 30 Then
                         Return 0.4
                     End If
                 End If
             End If
         Else
             If element.use_rcd Then
-                If CType(element, element).IDn_RCD >= 10 And CType(element, element).IDn_RCD <= 30 Then
+                If element.IDn_RCD >= 10 And element.IDn_RCD <= 30 Then
                     Return 0.4
                 End If
             ElseIf element.useCPD Then
-                If CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) >= 10 And CType(element, element).DeviceInSC.IDn_RCD(CType(element, element).DeviceSettings) <= 30 Then
+                If element.DeviceInSC.IDn_RCD(element.DeviceSettings) >= 10 And element.DeviceInSC.IDn_RCD(element.DeviceSettings) <= 30 Then
                     Return 0.4
                 End If
             End If
