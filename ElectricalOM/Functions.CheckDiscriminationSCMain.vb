@@ -365,8 +365,8 @@ Partial Module Functions
                         ' the upstream node recorded in IDN_forTTResults is used. This happens
                         ' only when its "idn" is above 0 and "parent_element" is set; otherwise
                         ' the check passes.
-                        If protectionEarth AndAlso TypeOf parentBoard Is db AndAlso (DirectCast(parentBoard, db)).IDN_forTTResults IsNot Nothing AndAlso DirectCast(parentBoard, db).IDN_forTTResults("idn") > 0 AndAlso DirectCast(parentBoard, db).IDN_forTTResults("parent_element") IsNot Nothing Then
-                            Dim p_node As TreeNode = DirectCast(parentBoard, db).IDN_forTTResults("parent_element")
+                        If protectionEarth AndAlso TypeOf parentBoard Is db AndAlso parentBoard.IDN_forTTResults IsNot Nothing AndAlso parentBoard.IDN_forTTResults("idn") > 0 AndAlso parentBoard.IDN_forTTResults("parent_element") IsNot Nothing Then
+                            Dim p_node As TreeNode = parentBoard.IDN_forTTResults("parent_element")
 
                             'if the node is db
                             If p_node.TreeNodeType = TreeNode.EnumTreeNodeType.db Then
