@@ -351,7 +351,7 @@ Partial Public Class editsupply
             ' changed.
             If oldsinglephase <> supply.SinglePhaseType OrElse oldsplitphase <> supply._SplitPhase Then
                 If supply.Nodes.Count > 0 Then
-                    If supply.Nodes(0).TreeNodeType = 2 Then
+                    If supply.Nodes(0).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.db Then
 
                         Dim u As Guid = System.Guid.NewGuid(), l As Guid = System.Guid.NewGuid()
 
@@ -427,7 +427,7 @@ Partial Public Class editsupply
         End If
 
         If supply.Nodes.Count > 0 Then
-            If supply.Nodes(0).TreeNodeType = 2 Then
+            If supply.Nodes(0).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.db Then
                 ElectricalOMCommon.element.UpdateDownReceiverBlockByNode(supply.Nodes(0), False)
             End If
         End If
@@ -487,7 +487,7 @@ Partial Public Class editsupply
         ' confirms, and only when the first child is a board (type 2).
         If premisesEdit Then
             If supply.Nodes.Count > 0 Then
-                If supply.Nodes(0).TreeNodeType = 2 Then
+                If supply.Nodes(0).TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.db Then
                     If ElectricalOMCommon.Electrical2OMeditionFunctions.lang = "_en" Then
                         If MessageBox.Show("Set the premises settings for all distribution circuits?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.Yes Then
                             fixdf(supply.Nodes(0))
@@ -525,7 +525,7 @@ Partial Public Class editsupply
     Private Sub fixdf(ByVal dbmain As ElectricalOMCommon.db)
         dbmain.PremisesSettings = SystemDetailsControl1.PremisesSetting.Clone
         For Each dbr As ElectricalOMCommon.Tree.TreeNode In dbmain.Nodes
-            If dbr.TreeNodeType = 2 Then
+            If dbr.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.db Then
                 Dim childDb As ElectricalOMCommon.db = dbr
                 fixdf(childDb)
             End If
