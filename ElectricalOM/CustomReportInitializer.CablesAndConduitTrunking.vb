@@ -127,9 +127,9 @@ Partial Module CustomReportInitializer
                 Dim CableHasCpc = element.name.Contains("AES 22")
                 ' cleanDesc keeps the key without the equipment tag and stays Nothing unless
                 ' GroupEquipType is set.
-                Dim aaa As String = Nothing
+                Dim cleanDesc As String = Nothing
                 If GroupEquipType Then
-                    aaa = key
+                    cleanDesc = key
                     If element._EqTag IsNot Nothing Then
                         key = element._EqTag & key
                     End If
@@ -144,7 +144,7 @@ Partial Module CustomReportInitializer
                     ' just below for this key; swapping the two lines would point every entry one
                     ' row too far.
                     HashTable(key).Add("Index", mc.DataGridCables.Rows.Count)
-                    HashTable(key).Add("cleanDesc", aaa)
+                    HashTable(key).Add("cleanDesc", cleanDesc)
                     HashTable(key).Add("EquipmentType", element._EqTag)
 
                     mc.DataGridCables.Rows.Add({key, 0.0})
@@ -168,7 +168,7 @@ Partial Module CustomReportInitializer
                     End If
 
                     If GroupEquipType Then
-                        aaa = KeyCpc
+                        cleanDesc = KeyCpc
                         If element._EqTag IsNot Nothing Then
                             KeyCpc = element._EqTag & KeyCpc
                         End If
@@ -181,7 +181,7 @@ Partial Module CustomReportInitializer
                         HashTable(KeyCpc).Add("Quantity", CalculatedLengthCpc)
                         HashTable(KeyCpc).Add("Cost", 0)
                         HashTable(KeyCpc).Add("Index", mc.DataGridCables.Rows.Count)
-                        HashTable(KeyCpc).Add("cleanDesc", aaa)
+                        HashTable(KeyCpc).Add("cleanDesc", cleanDesc)
                         HashTable(KeyCpc).Add("EquipmentType", element._EqTag)
                         mc.DataGridCables.Rows.Add({KeyCpc, 0.0})
                     End If
@@ -212,7 +212,7 @@ Partial Module CustomReportInitializer
                     End If
 
                     If GroupEquipType Then
-                        aaa = KeyCpcW
+                        cleanDesc = KeyCpcW
                         If element._EqTag IsNot Nothing Then
                             KeyCpcW = element._EqTag & KeyCpcW
                         End If
@@ -230,7 +230,7 @@ Partial Module CustomReportInitializer
                             HashTable(KeyCpcW).Add("Quantity", CalculatedLengthCpcW)
                             HashTable(KeyCpcW).Add("Cost", 0)
                             HashTable(KeyCpcW).Add("Index", mc.DataGridCables.Rows.Count)
-                            HashTable(KeyCpcW).Add("cleanDesc", aaa)
+                            HashTable(KeyCpcW).Add("cleanDesc", cleanDesc)
                             HashTable(KeyCpcW).Add("EquipmentType", element._EqTag)
                             mc.DataGridCables.Rows.Add({KeyCpcW, 0.0})
                         End If
@@ -304,9 +304,9 @@ Partial Module CustomReportInitializer
             End If
 
 
-            Dim aaa As String = Nothing
+            Dim cleanDesc As String = Nothing
             If GroupEquipType Then
-                aaa = key
+                cleanDesc = key
                 If element._EqTag IsNot Nothing AndAlso key <> "" Then
                     key = element._EqTag & key
                 End If
@@ -330,7 +330,7 @@ Partial Module CustomReportInitializer
                     HashTable(key).Add("Quantity", element.length * par)
                     HashTable(key).Add("Cost", 0)
                     HashTable(key).Add("Index", mc.DataGridConduitTrunking.Rows.Count)
-                    HashTable(key).Add("cleanDesc", aaa)
+                    HashTable(key).Add("cleanDesc", cleanDesc)
                     HashTable(key).Add("EquipmentType", element._EqTag)
                     mc.DataGridConduitTrunking.Rows.Add({key, 0.0})
                 End If
