@@ -157,13 +157,13 @@ Partial Public Class editsupply
 
 
         'VOLTS
-        Dim vvv As Double
+        Dim supplyVolts As Double
 
-        vvv = Convert.ToDouble(supply.VoltsPhase)
-        If supply.type = 3 Then vvv = Convert.ToDouble(getVolts(supply, 3, False))
+        supplyVolts = Convert.ToDouble(supply.VoltsPhase)
+        If supply.type = 3 Then supplyVolts = Convert.ToDouble(getVolts(supply, 3, False))
 
 
-        ProtectiveDeviceSelectorControlEAC.Init(new_main, supply.type, supply._TransformerDC, vvv, supply.EACProtectionDevicePoles, _
+        ProtectiveDeviceSelectorControlEAC.Init(new_main, supply.type, supply._TransformerDC, supplyVolts, supply.EACProtectionDevicePoles, _
                                                 supply.EACProtectionDeviceIn, supply.EACdeviceSettings _
                                                 , pdselector2.EnumSelectionType.EAC, supply.DC_Ikm, supply.ParallelProtection, supply.ParallelProtectionDerating, "AC", 1, 1, 1, False, supply.UseCurrentLimitngEACProtection)
         ' -1 stands for no main board.
