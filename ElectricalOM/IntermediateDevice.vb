@@ -441,9 +441,9 @@ Public MustInherit Class PropertySchematicItems
                         ' module value.
                         For Each s In _sbdTag.Switchboards
 
-                            Dim kkk As Integer = _sbdTag.Switchboards.IndexOf(s)
-                            If _sbdTag.SuppliesIndexes(CType(kkk, UInteger)) = paircktway AndAlso _sbdTag.Supplies(CType(kkk, UInteger)) Is myowner.Group Then
-                                paircktway = kkk
+                            Dim switchboardIndex As Integer = _sbdTag.Switchboards.IndexOf(s)
+                            If _sbdTag.SuppliesIndexes(CType(switchboardIndex, UInteger)) = paircktway AndAlso _sbdTag.Supplies(CType(switchboardIndex, UInteger)) Is myowner.Group Then
+                                paircktway = switchboardIndex
                                 Exit For
                             End If
                         Next
