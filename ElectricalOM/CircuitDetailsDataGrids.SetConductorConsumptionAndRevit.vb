@@ -91,19 +91,19 @@ Partial Public Class CircuitDetailsDataGrids
                                 ' The suffixes are appended in a fixed order: LSF, LSZH, FR. If
                                 ' the base description is "X" and LSZH and FR are set, the result
                                 ' is "X,LSZH,FR".
-                                Dim kelok As String = ElectricalOMCommon.Electrical2OMeditionFunctions.getCableShortDescription(ele.cable)
+                                Dim shortDescription As String = ElectricalOMCommon.Electrical2OMeditionFunctions.getCableShortDescription(ele.cable)
 
                                 If ele.IsLSF Then
-                                    kelok += ",LSF"
+                                    shortDescription += ",LSF"
                                 End If
                                 If ele.IsLSZH Then
-                                    kelok += ",LSZH"
+                                    shortDescription += ",LSZH"
                                 End If
                                 If ele.IsFP Then
-                                    kelok += ",FR"
+                                    shortDescription += ",FR"
                                 End If
 
-                                ele.CableShortDiscription = kelok
+                                ele.CableShortDiscription = shortDescription
 
                             End If
                         ElseIf clickedColumn.ColumnIndex = 13 Then
@@ -116,19 +116,19 @@ Partial Public Class CircuitDetailsDataGrids
                                 End If
                                 ele.DisableCableSymbolizationRaise = False
 
-                                Dim kelok As String = ElectricalOMCommon.Electrical2OMeditionFunctions.getCableShortDescription(ele.cable)
+                                Dim shortDescription As String = ElectricalOMCommon.Electrical2OMeditionFunctions.getCableShortDescription(ele.cable)
 
                                 If ele.IsLSF Then
-                                    kelok += ",LSF"
+                                    shortDescription += ",LSF"
                                 End If
                                 If ele.IsLSZH Then
-                                    kelok += ",LSZH"
+                                    shortDescription += ",LSZH"
                                 End If
                                 If ele.IsFP Then
-                                    kelok += ",FR"
+                                    shortDescription += ",FR"
                                 End If
 
-                                ele.CableShortDiscription = kelok
+                                ele.CableShortDiscription = shortDescription
 
                             End If
                         ElseIf clickedColumn.ColumnIndex = 14 Then
@@ -138,19 +138,19 @@ Partial Public Class CircuitDetailsDataGrids
                                 ele.IsFP = e.Checked
                                 ele.DisableCableSymbolizationRaise = False
 
-                                Dim kelok As String = ElectricalOMCommon.Electrical2OMeditionFunctions.getCableShortDescription(ele.cable)
+                                Dim shortDescription As String = ElectricalOMCommon.Electrical2OMeditionFunctions.getCableShortDescription(ele.cable)
 
                                 If ele.IsLSF Then
-                                    kelok += ",LSF"
+                                    shortDescription += ",LSF"
                                 End If
                                 If ele.IsLSZH Then
-                                    kelok += ",LSZH"
+                                    shortDescription += ",LSZH"
                                 End If
                                 If ele.IsFP Then
-                                    kelok += ",FR"
+                                    shortDescription += ",FR"
                                 End If
 
-                                ele.CableShortDiscription = kelok
+                                ele.CableShortDiscription = shortDescription
 
                             End If
                         ElseIf clickedColumn.ColumnIndex = 15 Then
