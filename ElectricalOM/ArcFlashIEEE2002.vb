@@ -104,9 +104,9 @@ Public Class ArcFlashIEEE2002
         Dim isRed As Boolean
         ' cal returns the energy and fills level and col through its arguments for the
         ' colour-coded level box.
-        Dim cal1 = arc1.cal(level, col, arc1.Incident_Energy, isRed)
+        Dim energyCal = arc1.cal(level, col, arc1.Incident_Energy, isRed)
 
-        TextBoxExCal.Text = Math.Round(cal1, 2)
+        TextBoxExCal.Text = Math.Round(energyCal, 2)
         TextBoxLevel.Text = level
         TextBoxLevel.BackColor = col
         ' Boundaries come back in metres and are shown in mm, so 1.2 m shows as 1200.

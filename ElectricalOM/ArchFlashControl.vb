@@ -1042,10 +1042,10 @@ Public Class ArchFlashControl
             Dim res_en As Double = arc.Incident_Energy(Nothing)
             Dim img As Image = CreateBoundaryDiagramV2(arc, _main)
 
-            Dim ee1 As Double = Math.Round(arc.cal(RiskCat, rgb, res_en, danger), 2)
+            Dim energyCal As Double = Math.Round(arc.cal(RiskCat, rgb, res_en, danger), 2)
 
             Dim arcgauge As New ArcFlashInsidentEnergyGauge
-            arcgauge.setValue(ee1)
+            arcgauge.setValue(energyCal)
 
             ' The gauge is rendered through a temporary control into PNG bytes, then disposed.
             arcgauge.GaugeControl1.ExportToImage(ms, Drawing.Imaging.ImageFormat.Png)
