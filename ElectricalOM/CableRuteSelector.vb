@@ -152,16 +152,16 @@ Public Class CableRuteSelector
                     If xdoc_ex.Root.Name.ToString = "Sections" Then
                         Dim datas As New List(Of XElement)
                         For Each el_ex As XElement In xdoc_ex.Root.Elements
-                            Dim onlyay = True
+                            Dim isNewEntry = True
                             For Each el As XElement In xdoc.Root.Elements
                                 ' An entry counts as a duplicate when both Name and csa match as
                                 ' strings. Every element on both sides needs a Name attribute.
                                 If el_ex.Attribute("Name").Value = el.Attribute("Name").Value AndAlso el_ex.Attribute("csa")?.Value = el.Attribute("csa")?.Value Then
-                                    onlyay = False
+                                    isNewEntry = False
                                     Exit For
                                 End If
                             Next
-                            If onlyay Then
+                            If isNewEntry Then
                                 ' New entries are only compared against the existing data. If the
                                 ' imported file itself holds "A"/2.5 twice, both copies are added.
                                 datas.Add(el_ex)
