@@ -102,9 +102,9 @@ Partial Public Class CablesScheduleDwg
         Dim BBox As Box = ActiveDoc.Model.Entities.GetBoundingBox(True, True)
         Dim rec As New vdRect(ActiveDoc, BBox.Min - New gPoint(pad_x, pad_x), BBox.Width + 2 * pad_x, BBox.Height + 2 * pad_x, 0)
 
-        Dim ora As Single = paperHeight
+        Dim oldHeight As Single = paperHeight
         paperHeight = paperWidth
-        paperWidth = ora
+        paperWidth = oldHeight
 
         paperHeight = CType((paperHeight * targetDpi), System.Single)
         paperWidth = CType((paperWidth * targetDpi), System.Single)
@@ -157,10 +157,10 @@ Partial Public Class CablesScheduleDwg
     Private Sub doc_OnGetSaveFileFilterFormat(ByRef saveFilter As String) Handles ActiveDoc.OnGetSaveFileFilterFormat
         Dim saveInitialArray As String() = saveFilter.Split(New String() {"||"}, 2, StringSplitOptions.None)
         Dim addEntries As String = saveInitialArray(0) & "|"
-        Dim jolly As [String] = ""
+        Dim remainingFilters As [String] = ""
 
         If saveInitialArray.Length > 1 Then
-            jolly = saveInitialArray(1)
+            remainingFilters = saveInitialArray(1)
         End If
 
         addEntries = "Dwg (*.dwg)|*.dwg|"
@@ -169,7 +169,7 @@ Partial Public Class CablesScheduleDwg
         addEntries += "Vdml (*.vdml)|*.vdml|"
         addEntries += "Pdf (*.pdf)|*.pdf|"
         addEntries += "Png (*.png)|*.png|"
-        saveFilter = Convert.ToString(addEntries & Convert.ToString("|")) & jolly
+        saveFilter = addEntries & "|" & remainingFilters
     End Sub
 
     Private Sub doc_OnIsValidOpenFormat(sender As Object, ByVal extension As String, ByRef success As [Boolean]) Handles ActiveDoc.OnIsValidOpenFormat
