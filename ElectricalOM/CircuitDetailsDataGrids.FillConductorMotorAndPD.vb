@@ -13,37 +13,37 @@ Partial Public Class CircuitDetailsDataGrids
 #Region "Fill Grid"
 
     Public Sub popConductor(dg As DataGridView, element As element, HighLight As Boolean, level As String)
-        Dim Rowni(20) As String
+        Dim rowValues(20) As String
 
-        Rowni(0) = element.Name
-        Rowni(1) = If(element Is Me._headNode, element.TextForCircuitDetailsGrids(), level & "_ " & element.TextForCircuitDetailsGrids())
-        Rowni(1) = element.TextForCircuitDetailsGrids()
+        rowValues(0) = element.Name
+        rowValues(1) = If(element Is Me._headNode, element.TextForCircuitDetailsGrids(), level & "_ " & element.TextForCircuitDetailsGrids())
+        rowValues(1) = element.TextForCircuitDetailsGrids()
         Dim ShowConductor As Boolean = True
         If TypeOf element Is db AndAlso CType(element, db).HideConductor Then
             ShowConductor = False
         End If
         If ShowConductor Then
-            Rowni(2) = element.CableShortDiscription & " ,  " & element.CableSymbolization(True)
+            rowValues(2) = element.CableShortDiscription & " ,  " & element.CableSymbolization(True)
         Else
-            Rowni(2) = "-"
+            rowValues(2) = "-"
         End If
-        Rowni(3) = element.MethodDescription
+        rowValues(3) = element.MethodDescription
 
         If Not element.IsBusbar Then
             If element.MethodDescription.ToLower.Contains("trunking") Then
-                Rowni(3) &= " - " & element.InstallationSetting
+                rowValues(3) &= " - " & element.InstallationSetting
             ElseIf element.MethodDescription.Contains("Σωλήνωση") OrElse element.MethodDescription.ToLower.Contains("condu") Then
-                Rowni(3) &= " - " & element.InstallationSetting
+                rowValues(3) &= " - " & element.InstallationSetting
             End If
         End If
 
-        Rowni(4) = element.LengthText(element.length, True)
-        Rowni(5) = YesNo(element.ShowLength)
+        rowValues(4) = element.LengthText(element.length, True)
+        rowValues(5) = YesNo(element.ShowLength)
 
         If element.IsBusbar Then
-            Rowni(6) = element.it & " A"
-            Rowni(7) = "N/A"
-            Rowni(8) = "N/A"
+            rowValues(6) = element.it & " A"
+            rowValues(7) = "N/A"
+            rowValues(8) = "N/A"
         Else
 
 
@@ -51,67 +51,67 @@ Partial Public Class CircuitDetailsDataGrids
             If element.ParallelCables > 1 Then
                 Parenthesis = element.ParallelCables & "x"
             End If
-            Rowni(6) = Parenthesis & If(element._StandardForCable = "NEC US", USA_Functions.mm2toAWG(element.s1, True, False, True), element.s1 & "mm²") & " (" & Parenthesis & element.it & " A)"
+            rowValues(6) = Parenthesis & If(element._StandardForCable = "NEC US", USA_Functions.mm2toAWG(element.s1, True, False, True), element.s1 & "mm²") & " (" & Parenthesis & element.it & " A)"
 
-            Rowni(7) = element.CPC_Installation
+            rowValues(7) = element.CPC_Installation
             If element.CPC_Installation.ToLower.Contains("χωριστά") OrElse element.CPC_Installation.ToLower.Contains("separate") Then
                 If element.cpc_config = 0 Then
-                    Rowni(7) &= " (touching)"
+                    rowValues(7) &= " (touching)"
                 ElseIf element.cpc_config = 1 Then
-                    Rowni(7) &= " (spaced)"
+                    rowValues(7) &= " (spaced)"
                 End If
-                Dim tect As String = ""
+                Dim cpcPrefix As String = ""
                 If element.ParallelCPC > 1 Then
-                    tect = element.ParallelCPC & "x"
+                    cpcPrefix = element.ParallelCPC & "x"
                 End If
 
-                Rowni(8) = tect & If(element._StandardForCable = "NEC US", USA_Functions.mm2toAWG(element.s2, True, False, True) & " (" & element.s2 & "mm²)", element.s2 & "mm²") & element.getCPCElementDescriptionForGrid & element.getCPCInsulationDescriptionForGrid
+                rowValues(8) = cpcPrefix & If(element._StandardForCable = "NEC US", USA_Functions.mm2toAWG(element.s2, True, False, True) & " (" & element.s2 & "mm²)", element.s2 & "mm²") & element.getCPCElementDescriptionForGrid & element.getCPCInsulationDescriptionForGrid
 
             Else
-                Rowni(8) = " - "
+                rowValues(8) = " - "
             End If
             If element.Class2 Then
-                Rowni(7) = "Class 2"
-                Rowni(8) = " - "
+                rowValues(7) = "Class 2"
+                rowValues(8) = " - "
             End If
         End If
 
 
-        Rowni(9) = Math.Round(element.Iz, 2)
-        Rowni(ColCableID) = element.CableID
-        Rowni(11) = GetEnumDescription(element.CableDisplayShceme)
+        rowValues(9) = Math.Round(element.Iz, 2)
+        rowValues(ColCableID) = element.CableID
+        rowValues(11) = GetEnumDescription(element.CableDisplayShceme)
 
         If element.AllowLSF Then
-            Rowni(12) = YesNo(element.IsLSF)
+            rowValues(12) = YesNo(element.IsLSF)
         Else
-            Rowni(12) = "N/A"
+            rowValues(12) = "N/A"
         End If
 
         If element.AllowLSZH Then
-            Rowni(13) = YesNo(element.IsLSZH)
+            rowValues(13) = YesNo(element.IsLSZH)
         Else
-            Rowni(13) = "N/A"
+            rowValues(13) = "N/A"
         End If
 
-        Rowni(14) = YesNo(element.UsingFrCable)
+        rowValues(14) = YesNo(element.UsingFrCable)
 
         If element.AllowRun70 Then
-            Rowni(15) = YesNo(element.IsRunTo70)
+            rowValues(15) = YesNo(element.IsRunTo70)
         Else
-            Rowni(15) = "N/A"
+            rowValues(15) = "N/A"
         End If
 
         If element.UseUserMaxTemp Then
-            Rowni(16) = Math.Min(element.NORMAL_TEMP_S1, Math.Max(20, element.UserMaxTemp))
+            rowValues(16) = Math.Min(element.NORMAL_TEMP_S1, Math.Max(20, element.UserMaxTemp))
         Else
-            Rowni(16) = element.NORMAL_TEMP_S1
+            rowValues(16) = element.NORMAL_TEMP_S1
         End If
 
-        Rowni(17) = YesNo(element.HideCableDescription)
-        Rowni(18) = element.EC
-        Rowni(19) = YesNo(element.ShowMethod)
-        Rowni(20) = element._CableClass
-        Dim index As Integer = dg.Rows.Add(Rowni)
+        rowValues(17) = YesNo(element.HideCableDescription)
+        rowValues(18) = element.EC
+        rowValues(19) = YesNo(element.ShowMethod)
+        rowValues(20) = element._CableClass
+        Dim index As Integer = dg.Rows.Add(rowValues)
         dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         ElemetsRows(dg).Add(element, index)
 
@@ -144,36 +144,36 @@ Partial Public Class CircuitDetailsDataGrids
 
 #End Region
     Public Sub popMotor(dg As DataGridView, element As element, HighLight As Boolean, level As String)
-        Dim Rowni(9) As String
+        Dim rowValues(9) As String
 
-        Rowni(0) = element.Name
-        Rowni(1) = If(element Is Me._headNode, element.TextForCircuitDetailsGrids(), level & "_ " & element.TextForCircuitDetailsGrids())
-        Rowni(1) = element.TextForCircuitDetailsGrids()
-        Rowni(2) = element._MotorType
+        rowValues(0) = element.Name
+        rowValues(1) = If(element Is Me._headNode, element.TextForCircuitDetailsGrids(), level & "_ " & element.TextForCircuitDetailsGrids())
+        rowValues(1) = element.TextForCircuitDetailsGrids()
+        rowValues(2) = element._MotorType
         If element.MotorUseType = 1 Then
-            Rowni(3) = "Lift"
+            rowValues(3) = "Lift"
         Else
-            Rowni(3) = "General"
+            rowValues(3) = "General"
         End If
 
-        Rowni(4) = element.MotorEfficiency
-        Rowni(5) = element.MotorStartingCurrentM & " (" & (Math.Round(element.MotorStartingCurrentM * element.Ib, 2)) & "A)"
-        Rowni(6) = element.MotorStartingCurentDuration & " s"
+        rowValues(4) = element.MotorEfficiency
+        rowValues(5) = element.MotorStartingCurrentM & " (" & (Math.Round(element.MotorStartingCurrentM * element.Ib, 2)) & "A)"
+        rowValues(6) = element.MotorStartingCurentDuration & " s"
         If element._useMotorStartingVoltageDrop Then
-            Rowni(7) = "Yes"
+            rowValues(7) = "Yes"
         Else
-            Rowni(7) = "No"
+            rowValues(7) = "No"
         End If
-        Rowni(8) = element._MotorStartingVoltageDrop & " %"
+        rowValues(8) = element._MotorStartingVoltageDrop & " %"
         If _phase = 3 Then
             If element._UseMotorContribution Then
-                Rowni(9) = "Yes"
+                rowValues(9) = "Yes"
             Else
-                Rowni(9) = "No"
+                rowValues(9) = "No"
             End If
         End If
 
-        Dim index As Integer = dg.Rows.Add(Rowni)
+        Dim index As Integer = dg.Rows.Add(rowValues)
         dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         ElemetsRows(dg).Add(element, index)
 
@@ -183,48 +183,48 @@ Partial Public Class CircuitDetailsDataGrids
     End Sub
 
     Public Sub popCorrectionFactors(dg As DataGridView, element As element, HighLight As Boolean, level As String)
-        Dim Rowni(9) As String
+        Dim rowValues(9) As String
 
-        Rowni(0) = element.Name
-        Rowni(1) = If(element Is Me._headNode, element.TextForCircuitDetailsGrids(), level & "_ " & element.TextForCircuitDetailsGrids())
-        Rowni(1) = element.TextForCircuitDetailsGrids()
-        Rowni(2) = element.AmpientTemp.ToString & " (Ca:" & element.Ca & ")"
+        rowValues(0) = element.Name
+        rowValues(1) = If(element Is Me._headNode, element.TextForCircuitDetailsGrids(), level & "_ " & element.TextForCircuitDetailsGrids())
+        rowValues(1) = element.TextForCircuitDetailsGrids()
+        rowValues(2) = element.AmpientTemp.ToString & " (Ca:" & element.Ca & ")"
         If GlobalData.CoreRegulation <> GlobalData.EnumCoreRegulation.NoGrouping Then
-            Rowni(3) = "N/A"
+            rowValues(3) = "N/A"
         Else
-            Rowni(3) = getCiLengthMM(element.Ci_index) & " (Ci:" & element.Ci & ")"
+            rowValues(3) = getCiLengthMM(element.Ci_index) & " (Ci:" & element.Ci & ")"
         End If
         If element.Cg_index = 14 AndAlso element.Cg = 1 Then
-            Rowni(4) = "No grouping (Cg:" & element.Cg & ")"
+            rowValues(4) = "No grouping (Cg:" & element.Cg & ")"
         Else
-            Rowni(4) = getNumberOfCircuitsFromCg_index(element.Cg_index).ToString & " (Cg:" & element.Cg & ")"
+            rowValues(4) = getNumberOfCircuitsFromCg_index(element.Cg_index).ToString & " (Cg:" & element.Cg & ")"
         End If
-        Rowni(5) = "-"
-        Rowni(6) = "-"
+        rowValues(5) = "-"
+        rowValues(6) = "-"
         If element.install_method_reference = "Υπογ" Then
-            Rowni(3) = "N/A"
+            rowValues(3) = "N/A"
             Dim ht As Hashtable = getInstallationMethod(element.MethodCode)
             Dim depth As Double = getDepthFromCc1_index(element, CInt(element.Cc1_index), CInt(ht("method")))
-            Rowni(5) = depth.ToString & " (Cd:" & element.Cc1 & ")"
+            rowValues(5) = depth.ToString & " (Cd:" & element.Cc1 & ")"
             Dim R As Double = getSoilResistivityFromCc2_index(element, CInt(element.Cc2_index), CInt(ht("method")))
-            Rowni(6) = If(R > 0, R.ToString, "manual") & " (Cs:" & element.Cc2 & ")"
+            rowValues(6) = If(R > 0, R.ToString, "manual") & " (Cs:" & element.Cc2 & ")"
         End If
 
         If element.Cg < 1 AndAlso _main.UseSimOverload Then
-            Rowni(7) = BoolToYesNo(element.CgSimultaneous)
+            rowValues(7) = BoolToYesNo(element.CgSimultaneous)
         Else
-            Rowni(7) = "N/A"
+            rowValues(7) = "N/A"
         End If
-        If element.useParallelCables AndAlso Rowni(7) = "Yes" Then
-            Rowni(7) = Rowni(7) & " (Parallel cables)"
-        ElseIf element.useParallelCables AndAlso element.CgFixed AndAlso Rowni(7) = "No" Then
-            Rowni(7) = Rowni(7) & " (Fixed Cg)"
+        If element.useParallelCables AndAlso rowValues(7) = "Yes" Then
+            rowValues(7) = rowValues(7) & " (Parallel cables)"
+        ElseIf element.useParallelCables AndAlso element.CgFixed AndAlso rowValues(7) = "No" Then
+            rowValues(7) = rowValues(7) & " (Fixed Cg)"
         End If
 
-        Rowni(8) = BoolToYesNo(element.CgFixed)
-        Rowni(9) = BoolToYesNo(element.Cuv)
+        rowValues(8) = BoolToYesNo(element.CgFixed)
+        rowValues(9) = BoolToYesNo(element.Cuv)
 
-        Dim index As Integer = dg.Rows.Add(Rowni)
+        Dim index As Integer = dg.Rows.Add(rowValues)
         dg.Rows(index).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
         ElemetsRows(dg).Add(element, index)
         If HighLight Then
@@ -235,139 +235,139 @@ Partial Public Class CircuitDetailsDataGrids
 
     Public Sub popPD(dg As DataGridView, element As element, HighLight As Boolean, level As String)
         Const Row1 As Integer = 2
-        Dim Rowni(20) As String
+        Dim rowValues(20) As String
 
-        Rowni(0) = element.Name
-        Rowni(1) = If(element Is Me._headNode, element.TextForCircuitDetailsGrids(), level & "_ " & element.TextForCircuitDetailsGrids())
-        Rowni(1) = element.TextForCircuitDetailsGrids()
+        rowValues(0) = element.Name
+        rowValues(1) = If(element Is Me._headNode, element.TextForCircuitDetailsGrids(), level & "_ " & element.TextForCircuitDetailsGrids())
+        rowValues(1) = element.TextForCircuitDetailsGrids()
         If Not element.useCPD Then
-            Rowni(Row1) = "None"
+            rowValues(Row1) = "None"
         Else
-            Rowni(Row1) = element.getProtectionDescriptionForGrid
+            rowValues(Row1) = element.getProtectionDescriptionForGrid
         End If
 
         If Not element.use_rcd Then
-            Rowni(Row1 + 1) = "None"
+            rowValues(Row1 + 1) = "None"
         Else
-            Rowni(Row1 + 1) = element.getUseRCDDescription(True, True)
+            rowValues(Row1 + 1) = element.getUseRCDDescription(True, True)
         End If
 
         If Not element.useCPD Then
-            Rowni(Row1 + 2) = "N/A"
+            rowValues(Row1 + 2) = "N/A"
         Else
             If element.DeviceInSC.P5 Then '5 πόλων
-                Rowni(Row1 + 2) = 5
+                rowValues(Row1 + 2) = 5
             Else
-                Rowni(Row1 + 2) = element._CPDPoles
+                rowValues(Row1 + 2) = element._CPDPoles
             End If
         End If
 
 
         If element.useCPD AndAlso element.DeviceInSC.DeviceFamelyType = DeviceType.EnumDeviceInType.RCBO Then
-            Rowni(Row1 + 3) = element.rcbo_type
+            rowValues(Row1 + 3) = element.rcbo_type
         ElseIf element.use_rcd Then
-            Rowni(Row1 + 3) = element.rcd_classification_type
+            rowValues(Row1 + 3) = element.rcd_classification_type
         Else
-            Rowni(Row1 + 3) = "N/A"
+            rowValues(Row1 + 3) = "N/A"
         End If
 
 
         'rcd backup
-        Rowni(Row1 + 4) = "No"
+        rowValues(Row1 + 4) = "No"
         If Not TypeOf element Is spare Then
             If element.RCD_Backup Then
-                Rowni(Row1 + 4) = "Yes"
+                rowValues(Row1 + 4) = "Yes"
             End If
         End If
 
         If element.AllowAFDD Then 'allow
 
-            Rowni(Row1 + 5) = "No"
+            rowValues(Row1 + 5) = "No"
             If Not TypeOf element Is spare Then
                 If element.AFDD Then
-                    Rowni(Row1 + 5) = "Yes"
+                    rowValues(Row1 + 5) = "Yes"
                 End If
             End If
 
-            Rowni(Row1 + 6) = "No"
+            rowValues(Row1 + 6) = "No"
             If Not TypeOf element Is spare Then
                 If element.AFDDNotRequired Then
-                    Rowni(Row1 + 6) = "Yes"
+                    rowValues(Row1 + 6) = "Yes"
                 End If
             End If
         Else
 
-            Rowni(Row1 + 5) = "N/A"
-            Rowni(Row1 + 6) = "N/A"
+            rowValues(Row1 + 5) = "N/A"
+            rowValues(Row1 + 6) = "N/A"
         End If
 
         If Not TypeOf element Is spare Then
-            Rowni(Row1 + 7) = If(element.UseRCDNotRequired, "Yes", "No")
+            rowValues(Row1 + 7) = If(element.UseRCDNotRequired, "Yes", "No")
         Else
-            Rowni(Row1 + 7) = "N/A"
+            rowValues(Row1 + 7) = "N/A"
         End If
 
         If Not TypeOf element Is spare Then
-            Rowni(Row1 + 8) = element.t
+            rowValues(Row1 + 8) = element.t
         Else
-            Rowni(Row1 + 8) = "N/A"
+            rowValues(Row1 + 8) = "N/A"
         End If
 
-        Rowni(Row1 + 9) = "No"
+        rowValues(Row1 + 9) = "No"
         If Not TypeOf element Is spare Then
             If element.HideKA Then
-                Rowni(Row1 + 9) = "Yes"
+                rowValues(Row1 + 9) = "Yes"
             End If
         End If
 
-        Rowni(Row1 + 10) = "No"
+        rowValues(Row1 + 10) = "No"
         If Not TypeOf element Is spare Then
             If element.useCPD Then
                 If element.PDHide Then
-                    Rowni(Row1 + 10) = "Yes"
+                    rowValues(Row1 + 10) = "Yes"
                 End If
             End If
         End If
 
-        Rowni(Row1 + 11) = Math.Round(element.Inn, 2) & " A"
+        rowValues(Row1 + 11) = Math.Round(element.Inn, 2) & " A"
 
-        Rowni(Row1 + 12) = Math.Round(element.Ib, 2) & " A"
+        rowValues(Row1 + 12) = Math.Round(element.Ib, 2) & " A"
 
         Dim CurrentRating As Double = 1
         If element.useCPD AndAlso element.DeviceInSC.IsTMDevice Then
             CurrentRating = element.RDF
-            Rowni(Row1 + 13) = element.RDF & " (" & (Math.Round(element.Ib / element.RDF, 2)) & " A)"
+            rowValues(Row1 + 13) = element.RDF & " (" & (Math.Round(element.Ib / element.RDF, 2)) & " A)"
         Else
-            Rowni(Row1 + 13) = "N/A"
+            rowValues(Row1 + 13) = "N/A"
         End If
 
         Dim Rating As Double = -1
         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.device AndAlso Not element.TypeElement Is Nothing AndAlso element.TypeElement.IsMotor Then
-            Rowni(Row1 + 14) = Math.Round(element.MotorStarterRating, 2) & " A"
+            rowValues(Row1 + 14) = Math.Round(element.MotorStarterRating, 2) & " A"
             Rating = Math.Round(element.MotorStarterRating, 2)
         Else
-            Rowni(Row1 + 14) = "-"
+            rowValues(Row1 + 14) = "-"
         End If
 
 
-        Rowni(Row1 + 15) = If(element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.switchDevice, "", element.getDeviceSettingsString(True, False))
+        rowValues(Row1 + 15) = If(element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.switchDevice, "", element.getDeviceSettingsString(True, False))
 
 
-        Rowni(Row1 + 16) = If(element.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.db, "N/A", BoolToYesNo(CType(element, db)._useIncomerSPD))
+        rowValues(Row1 + 16) = If(element.TreeNodeType <> Tree.TreeNode.EnumTreeNodeType.db, "N/A", BoolToYesNo(CType(element, db)._useIncomerSPD))
 
 
         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.switchDevice OrElse (element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.device AndAlso element.kind = "1000") Then
-            Rowni(Row1 + 17) = ""
+            rowValues(Row1 + 17) = ""
 
-            Rowni(Row1 + 18) = ""
+            rowValues(Row1 + 18) = ""
         Else
-            Rowni(Row1 + 17) = Math.Round(element.ZsOnEarthFault, 4)
+            rowValues(Row1 + 17) = Math.Round(element.ZsOnEarthFault, 4)
 
 
-            Rowni(Row1 + 18) = Math.Round(element.upper_lim_zs, 4)
+            rowValues(Row1 + 18) = Math.Round(element.upper_lim_zs, 4)
         End If
 
-        Dim rowIndex As Integer = dg.Rows.Add(Rowni)
+        Dim rowIndex As Integer = dg.Rows.Add(rowValues)
 
         dg.Rows(rowIndex).Cells(1).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
 
