@@ -259,11 +259,11 @@ Partial Public Class editsupply
         MT.supply = supply
 
         Dim q As Integer = 0
-        Dim ii As Integer = 0
+        Dim comboPosition As Integer = 0
         q = 0
         ' Reads table rows 0 to 8, so cables must hold at least nine rows. For an external supply
-        ' the TWINPVC70/M/Cu row is left out of both combo boxes, so ii (combo position) falls
-        ' behind q (table row). If that row is at q = 4, rows 5 to 8 get ii 4 to 7, while
+        ' the TWINPVC70/M/Cu row is left out of both combo boxes, so comboPosition falls
+        ' behind q (table row). If that row is at q = 4, rows 5 to 8 get comboPosition 4 to 7, while
         ' MTCableRealIndexes still keeps every row's q.
         Do
 
@@ -271,9 +271,9 @@ Partial Public Class editsupply
             If Not (supply.type = 3 And cables(q).Item("code") = "TWINPVC70/M/Cu") Then
                 MT.ComboBox3.Items.Add(cables(q).Item("element") & " - " & cables(q).Item("description" & lang))
                 MT.ComboBox1.Items.Add(cables(q).Item("element") & " - " & cables(q).Item("description" & lang))
-                MT.MTCableCodes.Add(ii, cables(q).Item("code"))
-                MT.MTCableCodesIndexes.Add(cables(q).Item("code"), ii)
-                ii = ii + 1
+                MT.MTCableCodes.Add(comboPosition, cables(q).Item("code"))
+                MT.MTCableCodesIndexes.Add(cables(q).Item("code"), comboPosition)
+                comboPosition = comboPosition + 1
             End If
             MT.MTCableRealIndexes.Add(cables(q).Item("code"), q)
             q = q + 1
@@ -282,19 +282,19 @@ Partial Public Class editsupply
         ' The aluminium entries go into ComboBox3 only, with no MTCableCodes entry. They are keyed
         ' by their display text and take the positions after the last table entry.
         MT.ComboBox3.Items.Add("Al - ROSA 21 mm²")
-        MT.MTCableCodesIndexes.Add(MT.ComboBox3.Items(MT.ComboBox3.Items.Count - 1), ii)
-        ii = ii + 1
+        MT.MTCableCodesIndexes.Add(MT.ComboBox3.Items(MT.ComboBox3.Items.Count - 1), comboPosition)
+        comboPosition = comboPosition + 1
         MT.ComboBox3.Items.Add("Al - LILY 27 mm²")
-        MT.MTCableCodesIndexes.Add(MT.ComboBox3.Items(MT.ComboBox3.Items.Count - 1), ii)
-        ii = ii + 1
+        MT.MTCableCodesIndexes.Add(MT.ComboBox3.Items(MT.ComboBox3.Items.Count - 1), comboPosition)
+        comboPosition = comboPosition + 1
         MT.ComboBox3.Items.Add("Al - PANSY 42 mm²")
-        MT.MTCableCodesIndexes.Add(MT.ComboBox3.Items(MT.ComboBox3.Items.Count - 1), ii)
-        ii = ii + 1
+        MT.MTCableCodesIndexes.Add(MT.ComboBox3.Items(MT.ComboBox3.Items.Count - 1), comboPosition)
+        comboPosition = comboPosition + 1
         MT.ComboBox3.Items.Add("Al - POPY 53 mm²")
-        MT.MTCableCodesIndexes.Add(MT.ComboBox3.Items(MT.ComboBox3.Items.Count - 1), ii)
-        ii = ii + 1
+        MT.MTCableCodesIndexes.Add(MT.ComboBox3.Items(MT.ComboBox3.Items.Count - 1), comboPosition)
+        comboPosition = comboPosition + 1
         MT.ComboBox3.Items.Add("Al - OXLIP 107 mm²")
-        MT.MTCableCodesIndexes.Add(MT.ComboBox3.Items(MT.ComboBox3.Items.Count - 1), ii)
+        MT.MTCableCodesIndexes.Add(MT.ComboBox3.Items(MT.ComboBox3.Items.Count - 1), comboPosition)
 
         If MT.ComboBox1.Items.Count > 0 Then
             MT.ComboBox1.SelectedIndex = 0
