@@ -466,7 +466,7 @@ Partial Public Class CircuitDetailsDataGrids
                                 Dim m As String = form.Selection(element.CableActualCode)
                                 Dim info_code = methods(m)("info_code")
 
-                                Dim ii As Integer = 0
+                                Dim methodIndex As Integer = 0
                                 ' Methods are matched by info_code rather than by key, so a method
                                 ' listed under another key with the same info_code still matches.
                                 ' If none matches, ComboBox2 keeps the index it already had and
@@ -475,11 +475,11 @@ Partial Public Class CircuitDetailsDataGrids
                                     Dim info_code2 = methods(mm)("info_code")
 
                                     If info_code = info_code2 Then
-                                        Me._main.FinalCircuitEditorForGrid.ComboBox2.SelectedIndex = ii
+                                        Me._main.FinalCircuitEditorForGrid.ComboBox2.SelectedIndex = methodIndex
                                         Exit For
                                     End If
 
-                                    ii += 1
+                                    methodIndex += 1
 
                                 Next
 
@@ -538,16 +538,16 @@ Partial Public Class CircuitDetailsDataGrids
                                 Dim m As String = form.Selection(element.CableActualCode)
                                 Dim info_code = methods(m)("info_code")
 
-                                Dim ii As Integer = 0
+                                Dim methodIndex As Integer = 0
                                 For Each mm As String In Me._main.DBCircuitEditor1.MethodCodes
                                     Dim info_code2 = methods(mm)("info_code")
 
                                     If info_code = info_code2 Then
-                                        Me._main.DBCircuitEditor1.ComboBox2.SelectedIndex = ii
+                                        Me._main.DBCircuitEditor1.ComboBox2.SelectedIndex = methodIndex
                                         Exit For
                                     End If
 
-                                    ii += 1
+                                    methodIndex += 1
 
                                 Next
                                 If form.InstallationMethodSelector1.CheckBoxDefineDetails.Checked Then
