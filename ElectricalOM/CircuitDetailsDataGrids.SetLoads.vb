@@ -290,17 +290,17 @@ Partial Public Class CircuitDetailsDataGrids
                                     End If
                                 End If
                             ElseIf CircuitDetailsDataGridView.ColumnIndex = 20 Then
-                                Dim tst As Double
+                                Dim parsedValue As Double
                                 ' Fault levels are parsed from text with the current culture.
                                 ' Non-numeric or negative text leaves the board unchanged and is
                                 ' not reported.
-                                If Double.TryParse(NewType.getValue(Nothing), tst) AndAlso tst >= 0 Then
-                                    CType(CB_element, db).BoardFaultLevelUndo = tst
+                                If Double.TryParse(NewType.getValue(Nothing), parsedValue) AndAlso parsedValue >= 0 Then
+                                    CType(CB_element, db).BoardFaultLevelUndo = parsedValue
                                 End If
                             ElseIf CircuitDetailsDataGridView.ColumnIndex = 21 Then
-                                Dim tst As Double
-                                If Double.TryParse(NewType.getValue(Nothing), tst) AndAlso tst >= 0 Then
-                                    CType(CB_element, db).BoardRMS1sUndo = tst
+                                Dim parsedValue As Double
+                                If Double.TryParse(NewType.getValue(Nothing), parsedValue) AndAlso parsedValue >= 0 Then
+                                    CType(CB_element, db).BoardRMS1sUndo = parsedValue
                                 End If
                             End If
 
