@@ -482,25 +482,25 @@ Partial Public Class CircuitDetailsDataGrids
                     e(14) = ArcDisconnectionDeviceText(arc, device_scope)
                 End If
 
-                Dim rr As Integer = dg.Rows.Add(e)
+                Dim rowIndex As Integer = dg.Rows.Add(e)
                 ' Only active calculations get the coloured, bold category cell.
                 If Not arc.Deactivated Then
-                    dg.Rows(rr).Cells(7).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
-                    dg.Rows(rr).Cells(7).Style.BackColor = color
-                    dg.Rows(rr).Cells(7).Style.SelectionBackColor = color
-                    dg.Rows(rr).Cells(7).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
-                    dg.Rows(rr).Cells(7).Style.SelectionForeColor = Color.Black
+                    dg.Rows(rowIndex).Cells(7).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
+                    dg.Rows(rowIndex).Cells(7).Style.BackColor = color
+                    dg.Rows(rowIndex).Cells(7).Style.SelectionBackColor = color
+                    dg.Rows(rowIndex).Cells(7).Style.Font = BoldRowFont(dg.DefaultCellStyle.Font)
+                    dg.Rows(rowIndex).Cells(7).Style.SelectionForeColor = Color.Black
                 End If
 
                 ' Both maps are keyed by the row index returned by Rows.Add, so they stay valid
                 ' only while the grid rows keep the order they were added in.
-                rowArcCalcIncomerDic.Add(rr, device_scope)
+                rowArcCalcIncomerDic.Add(rowIndex, device_scope)
 
-                ArcCalcElements.Add(rr, arc)
+                ArcCalcElements.Add(rowIndex, arc)
                 ' Only LV rows go into ElemetsRows, so an element maps to its protective device
                 ' row, never to its panel or load end row.
                 If device_scope = ArcCalc.EnumDeviceScope.LV Then
-                    ElemetsRows(dg).Add(element, rr)
+                    ElemetsRows(dg).Add(element, rowIndex)
                 End If
             Else
                 e(3) = "-"
@@ -515,11 +515,11 @@ Partial Public Class CircuitDetailsDataGrids
                 e(12) = "-"
                 e(13) = "-"
                 e(14) = "-"
-                Dim rr As Integer = dg.Rows.Add(e)
-                rowArcCalcIncomerDic.Add(rr, device_scope)
-                ArcCalcElements.Add(rr, arc)
+                Dim rowIndex As Integer = dg.Rows.Add(e)
+                rowArcCalcIncomerDic.Add(rowIndex, device_scope)
+                ArcCalcElements.Add(rowIndex, arc)
                 If device_scope = ArcCalc.EnumDeviceScope.LV Then
-                    ElemetsRows(dg).Add(element, rr)
+                    ElemetsRows(dg).Add(element, rowIndex)
                 End If
             End If
         End If
