@@ -54,17 +54,17 @@ Public Class EquipmentTagColors
             Next
         Next
         For Each k In DicColors.Keys
-            Dim ima As Drawing.Bitmap
+            Dim swatch As Drawing.Bitmap
             Dim g As Drawing.Graphics
-            Dim brus As Drawing.SolidBrush
+            Dim brush As Drawing.SolidBrush
             ' The swatch is as wide as the colour column (50) and 20 pixels high.
-            ima = New Drawing.Bitmap(DataGridView1.Columns(1).Width, 20)
-            g = Drawing.Graphics.FromImage(ima)
-            brus = New Drawing.SolidBrush(Drawing.Color.FromArgb(DicColors(k)))
-            g.FillRectangle(brus, New Drawing.RectangleF(0, 0, DataGridView1.Columns(1).Width, 20))
-            brus.Dispose()
+            swatch = New Drawing.Bitmap(DataGridView1.Columns(1).Width, 20)
+            g = Drawing.Graphics.FromImage(swatch)
+            brush = New Drawing.SolidBrush(Drawing.Color.FromArgb(DicColors(k)))
+            g.FillRectangle(brush, New Drawing.RectangleF(0, 0, DataGridView1.Columns(1).Width, 20))
+            brush.Dispose()
             g.Dispose()
-            DataGridView1.Rows.Add(k, ima, Nothing)
+            DataGridView1.Rows.Add(k, swatch, Nothing)
         Next
     End Sub
 
@@ -76,17 +76,17 @@ Public Class EquipmentTagColors
                 ' Column 0 holds the tag, which is the key into DicColors.
                 Dim key As String = DataGridView1.Rows(e.RowIndex).Cells(0).Value
                 DicColors(key) = col.Color.ToArgb
-                Dim ima As Drawing.Bitmap
+                Dim swatch As Drawing.Bitmap
                 Dim g As Drawing.Graphics
-                Dim brus As Drawing.SolidBrush
-                ima = New Drawing.Bitmap(DataGridView1.Columns(1).Width, 20)
-                g = Drawing.Graphics.FromImage(ima)
-                brus = New Drawing.SolidBrush(Drawing.Color.FromArgb(DicColors(key)))
-                g.FillRectangle(brus, New Drawing.RectangleF(0, 0, DataGridView1.Columns(1).Width, 20))
-                brus.Dispose()
+                Dim brush As Drawing.SolidBrush
+                swatch = New Drawing.Bitmap(DataGridView1.Columns(1).Width, 20)
+                g = Drawing.Graphics.FromImage(swatch)
+                brush = New Drawing.SolidBrush(Drawing.Color.FromArgb(DicColors(key)))
+                g.FillRectangle(brush, New Drawing.RectangleF(0, 0, DataGridView1.Columns(1).Width, 20))
+                brush.Dispose()
                 g.Dispose()
                 Dim oldIma = TryCast(DataGridView1.Rows(e.RowIndex).Cells(1).Value, Drawing.Image)
-                DataGridView1.Rows(e.RowIndex).Cells(1).Value = ima
+                DataGridView1.Rows(e.RowIndex).Cells(1).Value = swatch
                 If oldIma IsNot Nothing Then oldIma.Dispose()
             End If
             col.Dispose()
