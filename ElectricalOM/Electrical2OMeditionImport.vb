@@ -196,9 +196,9 @@ Module Electrical2OMeditionImport
     ''' </summary>
     Friend Function getDeviceIdFromProtection_description(PD As String, KA As String, Rating As String) As String
 
-        Dim V1 As String = PD & " " & Rating & "A " & KA & "kA"
+        Dim deviceKey As String = PD & " " & Rating & "A " & KA & "kA"
 
-        If OLdDeviceMap.ContainsKey(V1) Then Return OLdDeviceMap(V1)
+        If OLdDeviceMap.ContainsKey(deviceKey) Then Return OLdDeviceMap(deviceKey)
 
         ' Residual-current ratings that RCBO, RCD and RCCB families must share with the
         ' description. The first rating found in both strings decides. None of these strings is
@@ -339,8 +339,8 @@ Module Electrical2OMeditionImport
                                     ' added between the first check and this point within one call
                                     ' only if the cache is shared. Add stays guarded so a
                                     ' duplicate key never throws.
-                                    If Not OLdDeviceMap.ContainsKey(V1) Then
-                                        OLdDeviceMap.Add(V1, IdToReturn)
+                                    If Not OLdDeviceMap.ContainsKey(deviceKey) Then
+                                        OLdDeviceMap.Add(deviceKey, IdToReturn)
                                     End If
 
                                     Return IdToReturn
