@@ -88,18 +88,18 @@ Partial Public Class HLDBSchedule
         Dim Phase As Object = XrTableCell72.Report.GetNextColumnValue("Phase")
         Dim Is3Ph As Boolean = Me.Is3Ph
         Dim tpn As Boolean = XrTableCell72.Report.GetCurrentColumnValue("tpn")
-        Dim Way1 As Object
-        Dim Phase1 As Object
+        Dim currentWay As Object
+        Dim currentPhase As Object
         Dim Is3Ph1 As Boolean
         If Me.Is3Ph Then
-            Way1 = XrTableCell72.Report.GetCurrentColumnValue("Way")
-            Phase1 = XrTableCell72.Report.GetCurrentColumnValue("Phase")
+            currentWay = XrTableCell72.Report.GetCurrentColumnValue("Way")
+            currentPhase = XrTableCell72.Report.GetCurrentColumnValue("Phase")
             Is3Ph1 = Me.Is3Ph
             ' With tpn set, L1 takes the top edge, L2 the sides and L3 the bottom, so each group
             ' is framed as one box. Otherwise every cell gets a full border. Cells 72 and 73 are
             ' left out of these loops.
-            If Way1 = "" Then
-                If Phase1 = "L1" Then
+            If currentWay = "" Then
+                If currentPhase = "L1" Then
                     XrTableCell72.Borders = BorderSide.Left Or BorderSide.Top
                     If tpn Then
                         For Each c As XRTableCell In XrTableRow11.Cells
@@ -116,7 +116,7 @@ Partial Public Class HLDBSchedule
 
                         Next
                     End If
-                ElseIf Phase1 = "L3" Then
+                ElseIf currentPhase = "L3" Then
                     XrTableCell72.Borders = BorderSide.Left Or BorderSide.Bottom
                     If tpn Then
                         For Each c As XRTableCell In XrTableRow11.Cells
@@ -134,7 +134,7 @@ Partial Public Class HLDBSchedule
                         Next
                     End If
                 End If
-            ElseIf Phase1 = "L2" Then
+            ElseIf currentPhase = "L2" Then
                 XrTableCell72.Borders = BorderSide.Left
                 If tpn Then
                     For Each c As XRTableCell In XrTableRow11.Cells
