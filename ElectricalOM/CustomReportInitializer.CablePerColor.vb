@@ -184,33 +184,33 @@ Partial Module CustomReportInitializer
                 ' 40 m with 2 neutrals gives 80. lenN is Double, so no rounding happens here.
                 If parallelNeutrals > 0 Then
                     Dim lenN As Double = element.length * parallelNeutrals
-                    Dim desc2 As String = ""
-                    desc2 = Electrical2OMeditionFunctions.getCableShortDescription(element.cable) & FR & LSF & LSZH & " [Cores: " & 1 & "] " & element.sN & "mm²"
-                    desc2 = "[N] " & desc2
+                    Dim neutralDesc As String = ""
+                    neutralDesc = Electrical2OMeditionFunctions.getCableShortDescription(element.cable) & FR & LSF & LSZH & " [Cores: " & 1 & "] " & element.sN & "mm²"
+                    neutralDesc = "[N] " & neutralDesc
 
                     'Εξαιρεθείσα από ελέγχους
                     If element.ExcludeFromChecks = True Then
-                        desc2 = "[Existing] " & desc2
+                        neutralDesc = "[Existing] " & neutralDesc
                     End If
                     If GroupEquipType Then
-                        diffDescr = desc2
+                        diffDescr = neutralDesc
                         If element._EqTag IsNot Nothing Then
-                            desc2 = element._EqTag & desc2
+                            neutralDesc = element._EqTag & neutralDesc
                         End If
                     End If
-                    If HashTable.ContainsKey(desc2) Then
-                        HashTable(desc2)("Quantity") += lenN
+                    If HashTable.ContainsKey(neutralDesc) Then
+                        HashTable(neutralDesc)("Quantity") += lenN
                     Else
-                        HashTable.Add(desc2, New Hashtable)
-                        HashTable(desc2).Add("Quantity", lenN)
-                        HashTable(desc2).Add("Cost", 0)
-                        HashTable(desc2).Add("Index", mc.DataGridCables.Rows.Count)
-                        HashTable(desc2).Add("cleanDesc", diffDescr)
+                        HashTable.Add(neutralDesc, New Hashtable)
+                        HashTable(neutralDesc).Add("Quantity", lenN)
+                        HashTable(neutralDesc).Add("Cost", 0)
+                        HashTable(neutralDesc).Add("Index", mc.DataGridCables.Rows.Count)
+                        HashTable(neutralDesc).Add("cleanDesc", diffDescr)
 
-                        HashTable(desc2).Add("EquipmentType", element._EqTag)
-                        mc.DataGridCables.Rows.Add(desc2, 0.0)
+                        HashTable(neutralDesc).Add("EquipmentType", element._EqTag)
+                        mc.DataGridCables.Rows.Add(neutralDesc, 0.0)
                     End If
-                    _boq_sort(HashTable(desc2), 0, element.sN)
+                    _boq_sort(HashTable(neutralDesc), 0, element.sN)
                 End If
 
 
