@@ -1459,74 +1459,74 @@ Module FTimportFunctions
     ''' FTXelement_TMP_DBTest for the measurements.
     ''' </summary>
     Public Function createDB_From_Main(ByVal x As XElement, tests As Dictionary(Of String, XElement)) As db
-        Dim nnew As New db
-        nnew.use_isolating_switch = False
+        Dim newBoard As New db
+        newBoard.use_isolating_switch = False
 
-        nnew.FTXelement_TMP_DB = x
+        newBoard.FTXelement_TMP_DB = x
         If x.Element("BoardID") IsNot Nothing AndAlso tests.ContainsKey(x.Element("BoardID").Value) Then
-            nnew.FTXelement_TMP_DBTest = tests(x.Element("BoardID").Value)
+            newBoard.FTXelement_TMP_DBTest = tests(x.Element("BoardID").Value)
         End If
-        nnew.Name = "DB_" & getGUID(False)
-        nnew._isSwitchBoard = True
-        nnew._PlanPrefix = x.Element("BoardName").Value
-        nnew.Text = nnew._PlanPrefix
+        newBoard.Name = "DB_" & getGUID(False)
+        newBoard._isSwitchBoard = True
+        newBoard._PlanPrefix = x.Element("BoardName").Value
+        newBoard.Text = newBoard._PlanPrefix
         ' IsLooped must parse as Boolean.
         If x.Element("IsLooped") IsNot Nothing AndAlso CBool(x.Element("IsLooped").Value) = True Then
-            nnew._HideConductor = True
+            newBoard._HideConductor = True
         End If
-        SetPhase(nnew, x)
-        SetDBTestResult(nnew, x)
+        SetPhase(newBoard, x)
+        SetDBTestResult(newBoard, x)
 
         If x.Element("ProtectionBS") IsNot Nothing Then
             Dim dvID = FTImport.getprotectiveDevice(x)
             If dvID IsNot Nothing Then
-                nnew._PDSCId = dvID
-                If nnew.DeviceInSC IsNot Nothing Then
-                    nnew.useDForPreDefineLoad = 1
-                    nnew.PreDefineLoad_L1 = Math.Round(230 * nnew.DeviceInSC.Rating / 1000, 2)
-                    nnew.PreDefineLoad_L2 = nnew.PreDefineLoad_L1
-                    nnew.PreDefineLoad_L3 = nnew.PreDefineLoad_L1
+                newBoard._PDSCId = dvID
+                If newBoard.DeviceInSC IsNot Nothing Then
+                    newBoard.useDForPreDefineLoad = 1
+                    newBoard.PreDefineLoad_L1 = Math.Round(230 * newBoard.DeviceInSC.Rating / 1000, 2)
+                    newBoard.PreDefineLoad_L2 = newBoard.PreDefineLoad_L1
+                    newBoard.PreDefineLoad_L3 = newBoard.PreDefineLoad_L1
                 End If
             End If
         End If
-        Return nnew
+        Return newBoard
     End Function
     ''' <summary>
     ''' Creates a circuit element and adds it to db itself, so callers do not add it again.
     ''' </summary>
     Public Function setElements_From_TestResult(ByVal x As XElement, ByVal db As db) As element
-        Dim nnew As New element
-        nnew.FTXelement_TMP = x
-        nnew.Name = "ELEMENT_" & getGUID(False)
-        nnew._PlanPrefix = x.Element("CircuitName").Value
-        nnew._num = 1
-        SetPhase(nnew, x)
+        Dim newCircuit As New element
+        newCircuit.FTXelement_TMP = x
+        newCircuit.Name = "ELEMENT_" & getGUID(False)
+        newCircuit._PlanPrefix = x.Element("CircuitName").Value
+        newCircuit._num = 1
+        SetPhase(newCircuit, x)
         ' A three-phase circuit on a single-phase board is downgraded to single phase.
-        If nnew.type = element.cnPh3 Then
+        If newCircuit.type = element.cnPh3 Then
             If db.type = element.cnPh1 Then
-                nnew.type = element.cnPh1
+                newCircuit.type = element.cnPh1
             End If
         End If
 
         If x.Element("NoOfPoints") IsNot Nothing AndAlso x.Element("NoOfPoints").Value IsNot Nothing AndAlso IsNumeric(x.Element("NoOfPoints").Value) Then
-            nnew._num = CInt(x.Element("NoOfPoints").Value)
+            newCircuit._num = CInt(x.Element("NoOfPoints").Value)
         End If
         ' A zero or missing point count becomes 1.
-        If nnew._num = 0 Then nnew._num = 1
+        If newCircuit._num = 0 Then newCircuit._num = 1
         If x.Element("ProtectionBS") IsNot Nothing Then
             Dim dvID = FTImport.getprotectiveDevice(x)
-            If dvID IsNot Nothing Then nnew._PDSCId = dvID
+            If dvID IsNot Nothing Then newCircuit._PDSCId = dvID
         End If
         If x.Element("IsArcFaultDetectionDevice") IsNot Nothing Then
             Try
                 Dim IsArcFaultDetectionDeviceV As Boolean = CBool(x.Element("IsArcFaultDetectionDevice").Value)
-                nnew._AFDD = IsArcFaultDetectionDeviceV
+                newCircuit._AFDD = IsArcFaultDetectionDeviceV
             Catch ex As Exception
 
             End Try
         End If
-        db.Nodes.Add(nnew)
-        Return nnew
+        db.Nodes.Add(newCircuit)
+        Return newCircuit
     End Function
 
     ''' <summary>
