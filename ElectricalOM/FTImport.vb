@@ -295,13 +295,13 @@ Public Class FTImport
                 Return
             End If
 
-            Dim db1 As db
+            Dim selectedBoard As db
             If TypeOf TreeView1.SelectedNode Is db Then
-                db1 = TreeView1.SelectedNode
+                selectedBoard = TreeView1.SelectedNode
                 If _main.TreeView1.SelectedNode Is Nothing Then
                     If _main.TreeView1.Nodes.Count = 0 Then
                         _main.TreeView1.SkipTreeSelectEvent = True
-                        Dim sup As New supply With {.type = db1.type}
+                        Dim sup As New supply With {.type = selectedBoard.type}
 
                         ' Supply data is read only when the selected board sits directly under a
                         ' "Boards" node. That node's parent carries the certificate XElement. The
@@ -400,16 +400,16 @@ Public Class FTImport
                                     Dim CodeTMP As String = Nothing
                                     If BS IsNot Nothing AndAlso Rating IsNot Nothing Then CodeTMP = PDimportFunctions.PDEntity.getEomCodeFromPDdevice("Generic", BS, "", Type, Rating, ShortCircuitCapacity)
                                     If CodeTMP IsNot Nothing Then
-                                        db1._PDSCId = CodeTMP
+                                        selectedBoard._PDSCId = CodeTMP
 
-                                        If db1.DeviceInSC IsNot Nothing Then
-                                            db1.useDForPreDefineLoad = 1
+                                        If selectedBoard.DeviceInSC IsNot Nothing Then
+                                            selectedBoard.useDForPreDefineLoad = 1
                                             ' The default demand per phase is 230 × device rating
                                             ' / 1000, so a 100 A device gives 23. A valid
                                             ' MaxDemand below overwrites this value.
-                                            db1.PreDefineLoad_L1 = Math.Round(230.0 * db1.DeviceInSC.Rating / 1000.0, 2)
-                                            db1.PreDefineLoad_L2 = db1.PreDefineLoad_L1
-                                            db1.PreDefineLoad_L3 = db1.PreDefineLoad_L1
+                                            selectedBoard.PreDefineLoad_L1 = Math.Round(230.0 * selectedBoard.DeviceInSC.Rating / 1000.0, 2)
+                                            selectedBoard.PreDefineLoad_L2 = selectedBoard.PreDefineLoad_L1
+                                            selectedBoard.PreDefineLoad_L3 = selectedBoard.PreDefineLoad_L1
                                         End If
                                     End If
 
@@ -425,12 +425,12 @@ Public Class FTImport
                                             ' is used as-is. Any exception leaves the rating-based
                                             ' load in place.
                                             If certDetails.Element("MaxDemandUnits") IsNot Nothing AndAlso certDetails.Element("MaxDemandUnits").Value = "false" Then
-                                                db1.PreDefineLoad_L1 = Math.Round(230 * CDbl(t2) / 1000, 2)
+                                                selectedBoard.PreDefineLoad_L1 = Math.Round(230 * CDbl(t2) / 1000, 2)
                                             Else
-                                                db1.PreDefineLoad_L1 = CDbl(t2)
+                                                selectedBoard.PreDefineLoad_L1 = CDbl(t2)
                                             End If
-                                            db1.PreDefineLoad_L2 = db1.PreDefineLoad_L1
-                                            db1.PreDefineLoad_L3 = db1.PreDefineLoad_L1
+                                            selectedBoard.PreDefineLoad_L2 = selectedBoard.PreDefineLoad_L1
+                                            selectedBoard.PreDefineLoad_L3 = selectedBoard.PreDefineLoad_L1
                                         End If
                                     Catch ex As Exception
 
@@ -441,13 +441,13 @@ Public Class FTImport
                                     ' Either main switch field containing "60947" turns the
                                     ' isolating switch on. Neither field ever turns it off.
                                     If t2 IsNot Nothing AndAlso t2.Contains("60947") Then
-                                        db1._use_isolating_switch = True
+                                        selectedBoard._use_isolating_switch = True
                                     End If
 
                                     t2 = Nothing
                                     FTimportFunctions.SetStingXValue(t2, certDetails.Element("MainSwitchDevice"))
                                     If t2 IsNot Nothing AndAlso t2.Contains("60947") Then
-                                        db1._use_isolating_switch = True
+                                        selectedBoard._use_isolating_switch = True
                                     End If
 
                                     t2 = Nothing
@@ -456,7 +456,7 @@ Public Class FTImport
                                     ' than zero. Otherwise the board keeps its current value.
                                     If t2 IsNot Nothing AndAlso t2.Length > 0 AndAlso IsNumeric(t2) AndAlso
                                        CDbl(t2) > 0 Then
-                                        db1._isolating_switch_ampare = CDbl(t2)
+                                        selectedBoard._isolating_switch_ampare = CDbl(t2)
                                     End If
 
                                     Try
@@ -473,26 +473,26 @@ Public Class FTImport
                                                 Dim s1 As String = t2.Split("x")(1).Replace(" ", "").Replace("mm", "")
 
                                                 If ParallelCables.Length > 0 AndAlso IsNumeric(ParallelCables) Then
-                                                    db1.ParallelCables = CInt(ParallelCables)
-                                                    db1.useParallelCables = True
+                                                    selectedBoard.ParallelCables = CInt(ParallelCables)
+                                                    selectedBoard.useParallelCables = True
                                                 End If
 
                                                 If s1.Length > 0 AndAlso IsNumeric(s1) Then
-                                                    db1.s1 = CDbl(s1)
+                                                    selectedBoard.s1 = CDbl(s1)
                                                 End If
                                             Else
                                                 If IsNumeric(t2) Then
-                                                    db1.s1 = CDbl(t2)
+                                                    selectedBoard.s1 = CDbl(t2)
                                                 End If
                                             End If
                                             ' The install method is set only when a main switch
                                             ' conductor size is present. Its code depends on
                                             ' whether the board is type 1.
-                                            db1.install_method = 1
-                                            If db1.type = 1 Then
-                                                db1.install_method_code = "1/1/1"
+                                            selectedBoard.install_method = 1
+                                            If selectedBoard.type = 1 Then
+                                                selectedBoard.install_method_code = "1/1/1"
                                             Else
-                                                db1.install_method_code = "1/2/3"
+                                                selectedBoard.install_method_code = "1/2/3"
                                             End If
 
                                             ' The earth conductor is read only inside the main
@@ -508,23 +508,23 @@ Public Class FTImport
                                                     Dim s2 As String = t2.Split("x")(1).Replace(" ", "").Replace("mm", "")
 
                                                     If ParallelCables.Length > 0 AndAlso IsNumeric(ParallelCables) Then
-                                                        db1.ParallelCPC = CInt(ParallelCables)
-                                                        db1.UseParallelCPC = True
+                                                        selectedBoard.ParallelCPC = CInt(ParallelCables)
+                                                        selectedBoard.UseParallelCPC = True
                                                     End If
 
                                                     If s2.Length > 0 AndAlso IsNumeric(s2) Then
-                                                        db1.s2 = CDbl(s2)
+                                                        selectedBoard.s2 = CDbl(s2)
                                                     End If
                                                 Else
                                                     If IsNumeric(t2) Then
-                                                        db1.s2 = CDbl(t2)
+                                                        selectedBoard.s2 = CDbl(t2)
                                                     End If
                                                 End If
                                             End If
                                             ' The cable description and symbol are rebuilt only
                                             ' after s1 and s2 have been updated.
-                                            db1._CableShortDiscription = Electrical2OMeditionFunctions.getCableShortDescription(db1.cable)
-                                            Electrical2OMeditionFunctions.setCableSymbolization(db1, False, 0, 0, -1)
+                                            selectedBoard._CableShortDiscription = Electrical2OMeditionFunctions.getCableShortDescription(selectedBoard.cable)
+                                            Electrical2OMeditionFunctions.setCableSymbolization(selectedBoard, False, 0, 0, -1)
 
                                         End If
 
@@ -554,22 +554,22 @@ Public Class FTImport
                     If _main.TreeView1.SelectedNode.Nodes.Count = 0 Then
                         _main.TreeView1.SkipTreeSelectEvent = True
                         Dim sup_node = CType(_main.TreeView1.SelectedNode, supply)
-                        If sup_node.type = db1.type Then
+                        If sup_node.type = selectedBoard.type Then
                             _main.Cursor = Cursors.WaitCursor
                             ' Layout and redraw stay off while the board is copied. Layout comes
                             ' back before the per-node layout pass, and redraw is re-enabled last
                             ' so the drawing is refreshed once.
-                            Dim dis1 = _main._schematics_control._ptr_root.DisableLayout
-                            Dim dis2 = _main._schematics_control._ptr_root.DisableRedraw
+                            Dim layoutGuid = _main._schematics_control._ptr_root.DisableLayout
+                            Dim redrawGuid = _main._schematics_control._ptr_root.DisableRedraw
                             AddDb(_main, sup_node, TreeView1.SelectedNode, nodes)
-                            _main._schematics_control._ptr_root.EnableLayout(dis1)
+                            _main._schematics_control._ptr_root.EnableLayout(layoutGuid)
                             If Functions._MainForm.SplashScreenManager1.IsSplashFormVisible Then Functions._MainForm.SplashScreenManager1.CloseWaitForm()
                             Functions._MainForm.SplashScreenManager1.ShowWaitForm()
                             Functions._MainForm.SplashScreenManager1.SetWaitFormDescription("Layout")
                             For Each node In nodes
                                 node.Tag._RunLayout()
                             Next
-                            _main._schematics_control._ptr_root.EnableRedraw(dis2, True)
+                            _main._schematics_control._ptr_root.EnableRedraw(redrawGuid, True)
                             If sup_node.Nodes.Count > 0 Then
                                 ' Manual-mode layout is applied to the supply's first board after
                                 ' redraw is back on.
@@ -596,8 +596,8 @@ Public Class FTImport
                     ' Only switchboards accept an inserted board.
                     If db_node.isSwitchboard Then
                         _main.Cursor = Cursors.WaitCursor
-                        Dim dis1 = _main._schematics_control._ptr_root.DisableLayout
-                        Dim dis2 = _main._schematics_control._ptr_root.DisableRedraw
+                        Dim layoutGuid = _main._schematics_control._ptr_root.DisableLayout
+                        Dim redrawGuid = _main._schematics_control._ptr_root.DisableRedraw
 
                         ' For a type 1 target, the colour is set on the source board before AddDb
                         ' copies it.
@@ -609,7 +609,7 @@ Public Class FTImport
                         ' The target is updated and its conductor redrawn before layout resumes.
                         db_node.Tag.Update()
                         CType(db_node.Tag, PelmeRa.Primitives.CircuitOM).RaiseDrawConductor()
-                        _main._schematics_control._ptr_root.EnableLayout(dis1)
+                        _main._schematics_control._ptr_root.EnableLayout(layoutGuid)
                         If Functions._MainForm.SplashScreenManager1.IsSplashFormVisible Then Functions._MainForm.SplashScreenManager1.CloseWaitForm()
                         Functions._MainForm.SplashScreenManager1.ShowWaitForm()
                         Functions._MainForm.SplashScreenManager1.SetWaitFormDescription("Layout")
@@ -618,7 +618,7 @@ Public Class FTImport
                         Next
 
                         If Functions._MainForm.SplashScreenManager1.IsSplashFormVisible Then Functions._MainForm.SplashScreenManager1.CloseWaitForm()
-                        _main._schematics_control._ptr_root.EnableRedraw(dis2, True)
+                        _main._schematics_control._ptr_root.EnableRedraw(redrawGuid, True)
                         _main.Cursor = Cursors.Default
                     Else
                         MessageBox.Show("Insert to Distribution Board elements is not supported at the moment", "Message", MessageBoxButtons.OK,
