@@ -305,42 +305,42 @@ Partial Module Functions
                         ' board has neither incomer SC nor CPD. The climb stays on boards with the
                         ' same DC flag and stops at the first incomer SC or CPD, at a transformer,
                         ' or at a supply.
-                        Dim parentdb1 As db = cableElement.Parent
-                        If parentdb1 Is Nothing Then
-                            parentdb1 = cableElement.ActualParent
+                        Dim upstreamBoard As db = cableElement.Parent
+                        If upstreamBoard Is Nothing Then
+                            upstreamBoard = cableElement.ActualParent
                         End If
                         Dim p_Curve As TimeAmparesCurve = Nothing
                         Dim p_ITrip As Double
                         Dim parentSupply As supply = Nothing
-                        Do While parentdb1 IsNot Nothing AndAlso parentdb1.DC = cableElement.DC AndAlso Not parentdb1.IsTransformer
-                            If parentdb1.useIncomerSC Then
-                                p_Curve = parentdb1.IncomersTimeAmperesCurve
-                                p_ITrip = parentdb1.IncomerInn
+                        Do While upstreamBoard IsNot Nothing AndAlso upstreamBoard.DC = cableElement.DC AndAlso Not upstreamBoard.IsTransformer
+                            If upstreamBoard.useIncomerSC Then
+                                p_Curve = upstreamBoard.IncomersTimeAmperesCurve
+                                p_ITrip = upstreamBoard.IncomerInn
                                 Exit Do
-                            ElseIf parentdb1.useCPD Then
-                                p_Curve = parentdb1.TimeAmperesCurve
-                                p_ITrip = parentdb1.Inn
+                            ElseIf upstreamBoard.useCPD Then
+                                p_Curve = upstreamBoard.TimeAmperesCurve
+                                p_ITrip = upstreamBoard.Inn
                                 Exit Do
-                            ElseIf TypeOf parentdb1.Parent Is db Then
-                                parentdb1 = parentdb1.Parent
-                                If parentdb1.IsTransformer Then
+                            ElseIf TypeOf upstreamBoard.Parent Is db Then
+                                upstreamBoard = upstreamBoard.Parent
+                                If upstreamBoard.IsTransformer Then
                                     Exit Do
                                 End If
-                            ElseIf parentdb1.Parent IsNot Nothing AndAlso parentdb1.Parent.TreeNodeType = TreeNode.EnumTreeNodeType.supply Then
-                                parentSupply = parentdb1.Parent
+                            ElseIf upstreamBoard.Parent IsNot Nothing AndAlso upstreamBoard.Parent.TreeNodeType = TreeNode.EnumTreeNodeType.supply Then
+                                parentSupply = upstreamBoard.Parent
                                 Exit Do
                             Else
                                 Exit Do
                             End If
                         Loop
-                        If parentdb1.IsTransformer AndAlso parentdb1.TransformerIsolated Then
+                        If upstreamBoard.IsTransformer AndAlso upstreamBoard.TransformerIsolated Then
                             Return True
                         End If
                         ' A device found on the climb is graded first, then a reached supply. If
                         ' neither was found, as when the first board's DC flag differs, the check
                         ' passes.
                         If p_Curve IsNot Nothing Then
-                            Return checkDesctiminationByCurve(p_Curve, pCurve, p_ITrip, Itrip, parent_Isc, parentdb1.ParallelProtectionForSelectivityCheck, cableElement.ParallelProtectionForSelectivityCheck)
+                            Return checkDesctiminationByCurve(p_Curve, pCurve, p_ITrip, Itrip, parent_Isc, upstreamBoard.ParallelProtectionForSelectivityCheck, cableElement.ParallelProtectionForSelectivityCheck)
                         ElseIf parentSupply IsNot Nothing Then
                             If Not GlobalData.DNOSelectivity Then Return True
                             Dim p_supply As supply = parentSupply
