@@ -453,10 +453,10 @@ Public Class CableDescriptions
         ' Saves first so labels use the current list. This commits the edits even if the dialog is
         ' later cancelled.
         save()
-        Dim ptr As Guid = _main._schematics_control._ptr_root.DisableRedraw()
+        Dim redrawGuid As Guid = _main._schematics_control._ptr_root.DisableRedraw()
         ' Redraw and layout stay off for the whole board loop. The returned Guids are needed to
         ' turn them back on.
-        Dim ptr2 As Guid = _main._schematics_control._ptr_root.DisableLayout()
+        Dim layoutGuid As Guid = _main._schematics_control._ptr_root.DisableLayout()
         For Each x As PelmeRa.RootContainer.BoardInfo In _main._schematics_control._ptr_root.getAllBoards(_main.MultiThreadDbs, PelmeRa.RootContainer.BoardInfo.EnumSortingTypeForBoards.None, Nothing, False)
             If Not x.DB Is Nothing Then
                 DirectCast(x.DB, element).RefreshCableShortDescription()
@@ -481,8 +481,8 @@ Public Class CableDescriptions
             Next
         Next
 
-        _main._schematics_control._ptr_root.EnableRedraw(ptr, True)
-        _main._schematics_control._ptr_root.EnableLayout(ptr2)
+        _main._schematics_control._ptr_root.EnableRedraw(redrawGuid, True)
+        _main._schematics_control._ptr_root.EnableLayout(layoutGuid)
 
         Cursor = Cursors.Default
 
