@@ -162,13 +162,13 @@ Public Class ActiveScenarios
         underLoad = True
         With main
             ' All state changes go into a single undo step.
-            Dim undo1 As Integer = main.BeginUndo("Operation Scenario", True, False)
+            Dim undoIndex As Integer = main.BeginUndo("Operation Scenario", True, False)
             For Each db As String In Scenarios.Item(ListBoxScenarios.SelectedIndex).ElementsActiveState.Keys
                 SetActiveToElementByKey(db, Scenarios.Item(ListBoxScenarios.SelectedIndex).ElementsActiveState.Item(db))
             Next
             ' Calculations and the schematic are refreshed only after every state is set. The "*"
             ' marks the project as modified.
-            main.EndUndo(undo1)
+            main.EndUndo(undoIndex)
             .updatecalcs(False)
             ._schematics_control.ActiveDoc.Redraw(True)
             .isSave = "*"
