@@ -50,11 +50,11 @@ Partial Public Class CircuitDetailsDataGrids
             Functions._MainForm.SplashScreenManager1.ShowWaitForm()
 
             Dim redrawGuid As Guid = Guid.NewGuid
-            Dim guid1 As Guid = Guid.NewGuid
+            Dim layoutGuid As Guid = Guid.NewGuid
             ' The tokens returned here must be passed back to EnableRedraw and EnableLayout. The
             ' NewGuid values assigned above are overwritten.
             redrawGuid = Me._main.__schematics_control._ptr_root.DisableRedraw()
-            guid1 = Me._main.__schematics_control._ptr_root.DisableLayout
+            layoutGuid = Me._main.__schematics_control._ptr_root.DisableLayout
 
             Dim UndoRedoGuid As Integer = Me._main.BeginUndo("Coductor details edit", True, False)
 
@@ -230,7 +230,7 @@ Partial Public Class CircuitDetailsDataGrids
             End If
 
             ' Layout and redraw are re-enabled in the reverse order they were disabled.
-            Me._main.__schematics_control._ptr_root.EnableLayout(guid1)
+            Me._main.__schematics_control._ptr_root.EnableLayout(layoutGuid)
             Me._main.__schematics_control._ptr_root.EnableRedraw(redrawGuid, True)
 
 
@@ -311,12 +311,12 @@ Partial Public Class CircuitDetailsDataGrids
                 Me._main.Cursor = Cursors.WaitCursor
 
                 Dim redrawGuid As Guid = Guid.NewGuid
-                Dim guid1 As Guid = Guid.NewGuid
+                Dim layoutGuid As Guid = Guid.NewGuid
                 redrawGuid = Me._main.__schematics_control._ptr_root.DisableRedraw()
                 ' Layout is not paused for column 5. The matching check below must stay in step,
                 ' or EnableLayout would get an unused token.
                 If clickedColumn.ColumnIndex <> 5 Then
-                    guid1 = Me._main.__schematics_control._ptr_root.DisableLayout
+                    layoutGuid = Me._main.__schematics_control._ptr_root.DisableLayout
                 End If
 
 
@@ -351,7 +351,7 @@ Partial Public Class CircuitDetailsDataGrids
                 Me._main.BypasCircuitDetails = False
 
                 If clickedColumn.ColumnIndex <> 5 Then
-                    Me._main.__schematics_control._ptr_root.EnableLayout(guid1)
+                    Me._main.__schematics_control._ptr_root.EnableLayout(layoutGuid)
                 End If
 
                 Me._main.__schematics_control._ptr_root.EnableRedraw(redrawGuid, True)
@@ -424,12 +424,12 @@ Partial Public Class CircuitDetailsDataGrids
             Me._main.Cursor = Cursors.WaitCursor
 
             Dim redrawGuid As Guid = Guid.NewGuid
-            Dim guid1 As Guid = Guid.NewGuid
+            Dim layoutGuid As Guid = Guid.NewGuid
             redrawGuid = Me._main.__schematics_control._ptr_root.DisableRedraw()
             ' Layout pausing depends on column 5 the same way as in the consumption handler, and
             ' the matching check below must stay in step.
             If clickedColumn.ColumnIndex <> 5 Then
-                guid1 = Me._main.__schematics_control._ptr_root.DisableLayout
+                layoutGuid = Me._main.__schematics_control._ptr_root.DisableLayout
             End If
 
 
@@ -458,7 +458,7 @@ Partial Public Class CircuitDetailsDataGrids
             Me._main.BypasCircuitDetails = False
 
             If clickedColumn.ColumnIndex <> 5 Then
-                Me._main.__schematics_control._ptr_root.EnableLayout(guid1)
+                Me._main.__schematics_control._ptr_root.EnableLayout(layoutGuid)
             End If
 
             Me._main.__schematics_control._ptr_root.EnableRedraw(redrawGuid, True)
