@@ -299,11 +299,11 @@ Partial Public Class CircuitDetailsDataGrids
 
                             If indA >= 0 AndAlso Me._main.FinalCircuitEditorForGrid.ComboBox3.Items.Count > indA Then
 
-                                Dim cab1 As Hashtable = f.CableDetailsSelectionControl1.getSelectedCable
-                                Dim cab2 As Hashtable = cables(Me._main.FinalCircuitEditorForGrid.cableIndexes(indA))
+                                Dim selectedCable As Hashtable = f.CableDetailsSelectionControl1.getSelectedCable
+                                Dim currentCable As Hashtable = cables(Me._main.FinalCircuitEditorForGrid.cableIndexes(indA))
                                 ' Is compares references, so the cable is applied only when both
                                 ' lookups give the same Hashtable object from cables.
-                                If cab1 Is cab2 Then
+                                If selectedCable Is currentCable Then
                                     Me._main.FinalCircuitEditorForGrid.ComboBox3.SelectedIndex = indA
                                     Me._main.FinalCircuitEditorForGrid.Button1_Click(Nothing, Nothing)
                                 End If
@@ -331,9 +331,9 @@ Partial Public Class CircuitDetailsDataGrids
 
                             If indA >= 0 AndAlso Me._main.DBCircuitEditor1.ComboBox3.Items.Count > indA Then
 
-                                Dim cab1 As Hashtable = f.CableDetailsSelectionControl1.getSelectedCable
-                                Dim cab2 As Hashtable = cables(Me._main.DBCircuitEditor1.cableIndexes(indA))
-                                If cab1 Is cab2 Then
+                                Dim selectedCable As Hashtable = f.CableDetailsSelectionControl1.getSelectedCable
+                                Dim currentCable As Hashtable = cables(Me._main.DBCircuitEditor1.cableIndexes(indA))
+                                If selectedCable Is currentCable Then
                                     Me._main.DBCircuitEditor1.ComboBox3.SelectedIndex = indA
                                     Me._main.DBCircuitEditor1.Button1_Click(Nothing, Nothing)
                                 End If
@@ -458,9 +458,9 @@ Partial Public Class CircuitDetailsDataGrids
                                 If form.Category = 0 Then
                                     Me._main.FinalCircuitEditorForGrid.ComboBoxMethodCategory.SelectedIndex = 0
                                 Else
-                                    Dim ind0 As Integer = Me._main.FinalCircuitEditorForGrid.Categories.IndexOf(form.Category)
-                                    If ind0 = -1 Then ind0 = 0
-                                    Me._main.FinalCircuitEditorForGrid.ComboBoxMethodCategory.SelectedIndex = ind0
+                                    Dim categoryIndex As Integer = Me._main.FinalCircuitEditorForGrid.Categories.IndexOf(form.Category)
+                                    If categoryIndex = -1 Then categoryIndex = 0
+                                    Me._main.FinalCircuitEditorForGrid.ComboBoxMethodCategory.SelectedIndex = categoryIndex
                                 End If
 
                                 Dim m As String = form.Selection(element.CableActualCode)
@@ -530,9 +530,9 @@ Partial Public Class CircuitDetailsDataGrids
                                 If form.Category = 0 Then
                                     Me._main.DBCircuitEditor1.ComboBoxMethodCategory.SelectedIndex = 0
                                 Else
-                                    Dim ind0 As Integer = Me._main.DBCircuitEditor1.Categories.IndexOf(form.Category)
-                                    If ind0 = -1 Then ind0 = 0
-                                    Me._main.DBCircuitEditor1.ComboBoxMethodCategory.SelectedIndex = ind0
+                                    Dim categoryIndex As Integer = Me._main.DBCircuitEditor1.Categories.IndexOf(form.Category)
+                                    If categoryIndex = -1 Then categoryIndex = 0
+                                    Me._main.DBCircuitEditor1.ComboBoxMethodCategory.SelectedIndex = categoryIndex
                                 End If
 
                                 Dim m As String = form.Selection(element.CableActualCode)
