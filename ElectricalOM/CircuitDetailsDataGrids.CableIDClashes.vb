@@ -38,39 +38,39 @@ Partial Public Class CircuitDetailsDataGrids
     End Sub
 
     Private Sub RefreshOpenEditors(kind As CellEditKind, targets As List(Of element))
-        Dim fle = _main._FinalCircuitEditor1
-        If fle IsNot Nothing AndAlso fle.this IsNot Nothing AndAlso targets.Contains(fle.this) Then
+        Dim finalEditor = _main._FinalCircuitEditor1
+        If finalEditor IsNot Nothing AndAlso finalEditor.this IsNot Nothing AndAlso targets.Contains(finalEditor.this) Then
             ' The editor's flag_load is held at 0 only while its boxes are written, then put back
             ' to the saved value rather than a fixed one, so the editor keeps whatever state it
             ' had.
-            Dim flag_load = fle.flag_load
-            fle.flag_load = 0
+            Dim flag_load = finalEditor.flag_load
+            finalEditor.flag_load = 0
             Select Case kind
                 Case CellEditKind.Prefix
-                    fle.TextBoxPrefix.Text = fle.this.PlanPrefix
+                    finalEditor.TextBoxPrefix.Text = finalEditor.this.PlanPrefix
                 Case CellEditKind.Description
-                    fle.TextBox1.Text = fle.this._Description
+                    finalEditor.TextBox1.Text = finalEditor.this._Description
                 Case CellEditKind.CableID
-                    fle.TextBoxCableID.Text = fle.this._CableID
+                    finalEditor.TextBoxCableID.Text = finalEditor.this._CableID
             End Select
-            fle.flag_load = flag_load
+            finalEditor.flag_load = flag_load
         End If
 
-        Dim dbe = _main._DBCircuitEditor1
-        If dbe IsNot Nothing AndAlso dbe.this IsNot Nothing AndAlso targets.Contains(dbe.this) Then
-            Dim flag_load = dbe.flag_load
-            dbe.flag_load = 0
+        Dim boardEditor = _main._DBCircuitEditor1
+        If boardEditor IsNot Nothing AndAlso boardEditor.this IsNot Nothing AndAlso targets.Contains(boardEditor.this) Then
+            Dim flag_load = boardEditor.flag_load
+            boardEditor.flag_load = 0
             Select Case kind
                 Case CellEditKind.Prefix
-                    dbe.TextBoxPrefix.Text = dbe.this.PlanPrefix
+                    boardEditor.TextBoxPrefix.Text = boardEditor.this.PlanPrefix
                 Case CellEditKind.Description
-                    dbe.TextBox1.Text = dbe.this._Description
+                    boardEditor.TextBox1.Text = boardEditor.this._Description
                 Case CellEditKind.CableID
-                    dbe.TextBoxCableID.Text = dbe.this._CableID
+                    boardEditor.TextBoxCableID.Text = boardEditor.this._CableID
                 Case CellEditKind.BoardLocation
-                    dbe.SystemDetailsControl1.TextBoxDescription.Text = dbe.this.BoardLocationWithUndo
+                    boardEditor.SystemDetailsControl1.TextBoxDescription.Text = boardEditor.this.BoardLocationWithUndo
             End Select
-            dbe.flag_load = flag_load
+            boardEditor.flag_load = flag_load
         End If
 
         ' Only prefix and description edits are shown in the tree-selection panels. The loads box
