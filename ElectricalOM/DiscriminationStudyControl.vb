@@ -331,14 +331,14 @@ Public Class DiscriminationStudyControl
                     If analyz.IsTransformer AndAlso analyz._TransformerDetails AndAlso Not analyz._TxInrushLimit Then
                         PdViewer1.CurveViewer1.SetBoardInrushPoint(analyz, analyz._TransformerInrush, analyz._TransformerInrushDuration)
                     ElseIf analyz.IsMotorStarter Then
-                        Dim we As ElectricalOMCommon.element = analyz.getMotor()
-                        If we IsNot Nothing Then
-                            If Not we.MotorTimeAmperesCurve Is Nothing AndAlso Not we.MotorTimeAmperesCurve.PolylineMaxCurve Is Nothing Then
-                                we.MotorTimeAmperesCurve.PolylineMaxCurve.SetUnRegisterDocument(PdViewer1.CurveViewer1.ActiveDoc)
-                                PdViewer1.CurveViewer1.MotorCurve = we.MotorTimeAmperesCurve
+                        Dim starterMotor As ElectricalOMCommon.element = analyz.getMotor()
+                        If starterMotor IsNot Nothing Then
+                            If Not starterMotor.MotorTimeAmperesCurve Is Nothing AndAlso Not starterMotor.MotorTimeAmperesCurve.PolylineMaxCurve Is Nothing Then
+                                starterMotor.MotorTimeAmperesCurve.PolylineMaxCurve.SetUnRegisterDocument(PdViewer1.CurveViewer1.ActiveDoc)
+                                PdViewer1.CurveViewer1.MotorCurve = starterMotor.MotorTimeAmperesCurve
                             End If
-                            ShowOverloadBand(we)
-                            m = we
+                            ShowOverloadBand(starterMotor)
+                            m = starterMotor
                         End If
                     ElseIf analyz.StreetLight AndAlso .TypeElement.HasStartingCurrent AndAlso .LEDSC Then
                         If Not _element.MotorTimeAmperesCurve Is Nothing AndAlso Not _element.MotorTimeAmperesCurve.PolylineMaxCurve Is Nothing Then
@@ -429,16 +429,16 @@ Public Class DiscriminationStudyControl
                     arr.Insert(0, currNode.Parent)
                     Exit Do
                 ElseIf Not currNode.Parent Is Nothing Then
-                    Dim eall As ElectricalOMCommon.db = currNode.Parent
+                    Dim parentBoard As ElectricalOMCommon.db = currNode.Parent
                     ' The walk crosses a change of the DC flag only while no protective node has
                     ' been collected yet. After that it stops at the first parent whose DC flag
                     ' differs from the selected element's.
-                    If arr.Count = 0 OrElse eall.DC = dc Then
+                    If arr.Count = 0 OrElse parentBoard.DC = dc Then
                         ' A UPS board with transformer details ends the walk without being added
                         ' to the list. It is handed to the viewer as UPSMode instead.
-                        If eall.IsUPS AndAlso eall._TransformerDetails AndAlso Not _element Is Nothing Then
+                        If parentBoard.IsUPS AndAlso parentBoard._TransformerDetails AndAlso Not _element Is Nothing Then
                             upsReached = True
-                            upsFound = eall
+                            upsFound = parentBoard
                             Exit Do
                         End If
                         currNode = currNode.Parent
@@ -447,8 +447,8 @@ Public Class DiscriminationStudyControl
                             foundLV = True
                             currNode = currNode.Parent
                         Else
-                            foundLV = eall.DC = _element.DC
-                            If eall.DC = _element.DC Then
+                            foundLV = parentBoard.DC = _element.DC
+                            If parentBoard.DC = _element.DC Then
                                 currNode = currNode.Parent
                             Else
                                 Exit Do
