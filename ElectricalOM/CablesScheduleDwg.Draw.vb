@@ -219,12 +219,12 @@ Partial Public Class CablesScheduleDwg
                 ' previous column's maximum corner, laying columns out left to right.
                 If lastsel IsNot Nothing Then ActiveDoc.CommandAction.CmdMove(sel, sel.GetBoundingBox.UpperLeft,
                                                                              lastsel.GetBoundingBox.Max + New gPoint(pad_x, 0))
-                Dim bb1 = sel.GetBoundingBox
-                Dim bb2 = firstsel.GetBoundingBox
+                Dim columnBox = sel.GetBoundingBox
+                Dim firstColumnBox = firstsel.GetBoundingBox
                 ' The frame uses this column's x and width but the first column's bottom and
                 ' height, so all frames share one height. With pad_x = 2 and a column 10 wide, the
                 ' frame starts 1 left of the text and is 12 wide, 1 taller, and starts 0.5 lower.
-                Dim framerect = New vdRect(ActiveDoc, New gPoint(bb1.Min.x, bb2.Min.y) - New gPoint(pad_x / 2, pad_x / 4), bb1.Width + pad_x, bb2.Height + pad_x / 2, 0)
+                Dim framerect = New vdRect(ActiveDoc, New gPoint(columnBox.Min.x, firstColumnBox.Min.y) - New gPoint(pad_x / 2, pad_x / 4), columnBox.Width + pad_x, firstColumnBox.Height + pad_x / 2, 0)
                 AddEntity(framerect)
                 lastsel = sel
             End If
@@ -239,9 +239,9 @@ Partial Public Class CablesScheduleDwg
                 ' Same placement rule as the leading column above.
                 If lastsel IsNot Nothing Then ActiveDoc.CommandAction.CmdMove(sel, sel.GetBoundingBox.UpperLeft,
                                                                               lastsel.GetBoundingBox.Max + New gPoint(pad_x, 0))
-                Dim bb1 = sel.GetBoundingBox
-                Dim bb2 = firstsel.GetBoundingBox
-                Dim framerect = New vdRect(ActiveDoc, New gPoint(bb1.Min.x, bb2.Min.y) - New gPoint(pad_x / 2, pad_x / 4), bb1.Width + pad_x, bb2.Height + pad_x / 2, 0)
+                Dim columnBox = sel.GetBoundingBox
+                Dim firstColumnBox = firstsel.GetBoundingBox
+                Dim framerect = New vdRect(ActiveDoc, New gPoint(columnBox.Min.x, firstColumnBox.Min.y) - New gPoint(pad_x / 2, pad_x / 4), columnBox.Width + pad_x, firstColumnBox.Height + pad_x / 2, 0)
                 AddEntity(framerect)
                 lastsel = sel
             Next
@@ -253,7 +253,7 @@ Partial Public Class CablesScheduleDwg
             If lastsel IsNot Nothing AndAlso lastsel.Count > 0 Then
                 ' Taken before any separator is added, so each line spans the full width of the
                 ' frames.
-                Dim bbc = ActiveDoc.Model.Entities.GetBoundingBox(True, True)
+                Dim drawingBox = ActiveDoc.Model.Entities.GetBoundingBox(True, True)
                 Dim firstItem = lastsel(0)
                 For Each item As vdFigure In lastsel
                     ' The first item is the column header; no line is drawn above it.
@@ -271,7 +271,7 @@ Partial Public Class CablesScheduleDwg
                         y = item.BoundingBox.Max.y + item.BoundingBox.Height / 2
                     End If
 
-                    AddEntity(New vdLine(ActiveDoc, New gPoint(bbc.Min.x, y), New gPoint(bbc.Max.x, y)))
+                    AddEntity(New vdLine(ActiveDoc, New gPoint(drawingBox.Min.x, y), New gPoint(drawingBox.Max.x, y)))
                 Next
             End If
 
