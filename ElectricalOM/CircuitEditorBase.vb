@@ -306,11 +306,11 @@ Public MustInherit Class CircuitEditorBase
             ComboBoxMethodCategory.Items.Add("All methods")
             If table IsNot Nothing AndAlso table("categories") IsNot Nothing Then
                 For Each item In CType(table("categories"), IEnumerable)
-                    Dim cc As Integer = item
+                    Dim categoryNo As Integer = item
                     ' Category 8 is not offered under the IEC family and under NEC.
-                    If cc = 8 AndAlso (ElectricalOMCommon.GlobalData.IsIECFamily() OrElse ElectricalOMCommon.GlobalData.CoreRegulation = ElectricalOMCommon.GlobalData.EnumCoreRegulation.NEC) Then Continue For
-                    Categories.Add(cc)
-                    ComboBoxMethodCategory.Items.Add(load_data.Method_Catgories_En(cc - 1))
+                    If categoryNo = 8 AndAlso (ElectricalOMCommon.GlobalData.IsIECFamily() OrElse ElectricalOMCommon.GlobalData.CoreRegulation = ElectricalOMCommon.GlobalData.EnumCoreRegulation.NEC) Then Continue For
+                    Categories.Add(categoryNo)
+                    ComboBoxMethodCategory.Items.Add(load_data.Method_Catgories_En(categoryNo - 1))
                 Next
             End If
             Dim prevLoad As Integer = flag_load
