@@ -339,8 +339,8 @@ Public Class ExportComputerSettings
 			If ImportFilePath Is Nothing OrElse Not File.Exists(ImportFilePath) Then
 				MessageBox.Show("Please select the settings file first!", "Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 			Else
-				Dim msg As DialogResult = MessageBox.Show("The import operation will now start. Are you sure you want to continue?", "Confirm to Import", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-				If msg = DialogResult.Yes Then
+				Dim answer As DialogResult = MessageBox.Show("The import operation will now start. Are you sure you want to continue?", "Confirm to Import", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+				If answer = DialogResult.Yes Then
 					ImportSettings()
 				End If
 			End If
