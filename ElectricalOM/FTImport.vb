@@ -672,26 +672,26 @@ Public Class FTImport
         Dim Search As FindOptions = CType(ToolStripComboBox1.SelectedIndex, FindOptions)
 
         If Search = FindOptions.JobID Then
-            For Each tmp In TreeNoode_JobID.Keys
-                If TreeNoode_JobID(tmp).ToLower.Contains(TextFind.Text.ToLower) Then
-                    Found.Add(tmp)
+            For Each node In TreeNoode_JobID.Keys
+                If TreeNoode_JobID(node).ToLower.Contains(TextFind.Text.ToLower) Then
+                    Found.Add(node)
                 End If
             Next
         ElseIf Search = FindOptions.InstallationTel Then
             ' Telephone and post code searches look only at top-level nodes and their direct
             ' children. Spaces are removed from both sides, so "01 23" matches "Tel: 0123".
-            For Each tmp As Tree.TreeNode In TreeView1.Nodes
-                For Each tmp1 As Tree.TreeNode In tmp.Nodes
-                    Dim chi As Tree.TreeNode = tmp1
+            For Each topNode As Tree.TreeNode In TreeView1.Nodes
+                For Each childNode As Tree.TreeNode In topNode.Nodes
+                    Dim chi As Tree.TreeNode = childNode
                     If chi.Text.ToLower.Replace(" ", "").Contains(("tel: " & TextFind.Text.ToLower).Replace(" ", "")) Then
                         Found.Add(chi)
                     End If
                 Next
             Next
         ElseIf Search = FindOptions.InstallationPostCode Then
-            For Each tmp As Tree.TreeNode In TreeView1.Nodes
-                For Each tmp1 As Tree.TreeNode In tmp.Nodes
-                    Dim chi As Tree.TreeNode = tmp1
+            For Each topNode As Tree.TreeNode In TreeView1.Nodes
+                For Each childNode As Tree.TreeNode In topNode.Nodes
+                    Dim chi As Tree.TreeNode = childNode
                     If chi.Text.ToLower.Replace(" ", "").Contains(("postcode: " & TextFind.Text.ToLower).Replace(" ", "")) Then
                         Found.Add(chi)
                     End If
@@ -699,9 +699,9 @@ Public Class FTImport
             Next
         ElseIf Search = FindOptions.Year Then
             ' Years match by prefix, and Job IDs match by substring. Both ignore case.
-            For Each tmp In TreeNoode_Year.Keys
-                If TreeNoode_Year(tmp).ToLower.StartsWith(TextFind.Text.ToLower) Then
-                    Found.Add(tmp)
+            For Each node In TreeNoode_Year.Keys
+                If TreeNoode_Year(node).ToLower.StartsWith(TextFind.Text.ToLower) Then
+                    Found.Add(node)
                 End If
             Next
         End If
@@ -1242,14 +1242,14 @@ Public Class FTImport
             ' FTimportFunctions.xClients, since the combo index is used directly as the list
             ' index.
             Dim client As XElement = FTimportFunctions.xClients(ComboBoxClients.SelectedIndex)
-            Dim v As List(Of Tree.TreeNode) = FTimportFunctions.ImportFT(client, Me)
+            Dim importedNodes As List(Of Tree.TreeNode) = FTimportFunctions.ImportFT(client, Me)
             ' building is set only after ImportFT returns and stays set while the nodes are added.
             building = True
             TreeView1.BeginUpdate()
             TreeView1.Nodes.Clear()
-            For Each tmp In v
-                TreeView1.Nodes.Add(tmp)
-                tmp.Expand()
+            For Each node In importedNodes
+                TreeView1.Nodes.Add(node)
+                node.Expand()
             Next
             TreeView1.EndUpdate()
             building = False
