@@ -31,26 +31,26 @@ Public Class InstallationMethodSelector
                 ' categories both share, e.g. {1,2,3} and {2,3,5} give {2,3}.
                 If CableConditionsIndex.Count = 1 Then
                     For Each item In CType(cables(key)("categories"), System.Collections.IEnumerable)
-                        Dim cc As Integer = item
+                        Dim categoryNo As Integer = item
                         Dim toAdd As Boolean = True
                         If GlobalData.IsIECFamily() Then
 
 
                             ' Category 8 is dropped under the IEC family and under NEC. The same
                             ' rule is repeated for later cables at the second check.
-                            If cc = 8 Then toAdd = False
+                            If categoryNo = 8 Then toAdd = False
                         Else
 
                             If GlobalData.CoreRegulation = GlobalData.EnumCoreRegulation.NEC Then
-                                If cc = 8 Then toAdd = False
+                                If categoryNo = 8 Then toAdd = False
                             End If
                         End If
-                        If toAdd Then Categories.Add(cc)
+                        If toAdd Then Categories.Add(categoryNo)
                     Next
                 Else
 
                     Dim cats As Integer() = cables(key)("categories")
-                    Dim ll As List(Of Integer) = New List(Of Integer)
+                    Dim sharedCategories As List(Of Integer) = New List(Of Integer)
                     For Each cat In cats
                         Dim toAdd As Boolean = True
 
@@ -64,9 +64,9 @@ Public Class InstallationMethodSelector
                                 If cat = 8 Then toAdd = False
                             End If
                         End If
-                        If toAdd AndAlso Categories.Contains(cat) Then ll.Add(cat)
+                        If toAdd AndAlso Categories.Contains(cat) Then sharedCategories.Add(cat)
                     Next
-                    Categories = ll
+                    Categories = sharedCategories
                 End If
 
             End If
@@ -141,32 +141,32 @@ Public Class InstallationMethodSelector
             If index = CableConditionsIndex(0) Then
                 Method_Codes.AddRange(method_list.ToArray)
             Else
-                Dim ll As New List(Of String)
+                Dim keptCodes As New List(Of String)
 
                 For Each k In method_list
                     ' Cables with core "M" carry their method id under "m_id" rather than "id".
                     Dim id As String = methods_descriptions(k)(Core & "id")
                     Dim mFound = False
-                    For Each kk In Method_Codes
+                    For Each keptCode In Method_Codes
                         ' A kept code may come from either core type, so both "id" and "m_id" are
                         ' compared.
-                        If methods_descriptions(kk).containskey("id") AndAlso methods_descriptions(kk)("id") = id Then
+                        If methods_descriptions(keptCode).containskey("id") AndAlso methods_descriptions(keptCode)("id") = id Then
                             mFound = True
 
                             Exit For
                         End If
 
-                        If methods_descriptions(kk).containskey("m_id") AndAlso methods_descriptions(kk)("m_id") = id Then
+                        If methods_descriptions(keptCode).containskey("m_id") AndAlso methods_descriptions(keptCode)("m_id") = id Then
                             mFound = True
 
                             Exit For
                         End If
                     Next
-                    If mFound AndAlso Not ll.Contains(k) Then
-                        ll.Add(k)
+                    If mFound AndAlso Not keptCodes.Contains(k) Then
+                        keptCodes.Add(k)
                     End If
                 Next
-                Method_Codes = ll
+                Method_Codes = keptCodes
             End If
         Next
 
