@@ -432,9 +432,9 @@ Public MustInherit Class PropertySchematicItems
                 ' Module numbers are unsigned, and circuit lookups take a signed index.
                 paircktway = CType(mymodule, Integer)
                 Try
-                    Dim cc As Primitives.CircuitOM = CType(mygrouptag, Primitives.ExposedGroupOM)._circuit(paircktway)
-                    If TypeOf (cc) Is Primitives.SwitchBoardOM Then
-                        _sbdTag = CType(cc, Primitives.SwitchBoardOM)
+                    Dim pairCircuit As Primitives.CircuitOM = CType(mygrouptag, Primitives.ExposedGroupOM)._circuit(paircktway)
+                    If TypeOf (pairCircuit) Is Primitives.SwitchBoardOM Then
+                        _sbdTag = CType(pairCircuit, Primitives.SwitchBoardOM)
                         paircktBase = _sbdTag.Internal
                         ' Replaces the module index with the position of the supply that feeds
                         ' this group at that index. If no supply matches, paircktway keeps the
@@ -447,8 +447,8 @@ Public MustInherit Class PropertySchematicItems
                                 Exit For
                             End If
                         Next
-                    ElseIf Not cc Is Nothing Then
-                        Return cc.TreeNode
+                    ElseIf Not pairCircuit Is Nothing Then
+                        Return pairCircuit.TreeNode
                     Else
                         Return Nothing
                     End If
