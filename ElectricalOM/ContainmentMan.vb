@@ -51,17 +51,17 @@ Public Class ContainmentMan
     Public Sub FixTags()
         'in case of undo then tags are copies of new entities and not anymore the "original" ones. Set them again to the original ones
         For Each cs In _main.ContainmentSystems
-            For Each t1 As TreeNode In Me.TreeView1.Nodes
-                If t1.Name = cs.ID Then
-                    t1.Tag = cs
+            For Each systemNode As TreeNode In Me.TreeView1.Nodes
+                If systemNode.Name = cs.ID Then
+                    systemNode.Tag = cs
                     For Each sec In cs.Sections
-                        For Each t2 As TreeNode In t1.Nodes
-                            If t2.Name = sec.ID Then
-                                t2.Tag = sec
+                        For Each sectionNode As TreeNode In systemNode.Nodes
+                            If sectionNode.Name = sec.ID Then
+                                sectionNode.Tag = sec
                                 For Each el In sec.Elements
-                                    For Each t3 As TreeNode In t2.Nodes
-                                        If t3.Name = el.ID Then
-                                            t3.Tag = el
+                                    For Each elementNode As TreeNode In sectionNode.Nodes
+                                        If elementNode.Name = el.ID Then
+                                            elementNode.Tag = el
                                             Exit For
                                         End If
                                     Next
@@ -468,22 +468,22 @@ Public Class ContainmentMan
         ' Nodes are rebuilt from the model, so every tag points at a current object.
         Me.TreeView1.Nodes.Clear()
         For Each cs In _main.ContainmentSystems
-            Dim t1 As New TreeNode(cs.Name)
-            t1.Name = cs.ID
-            t1.Tag = cs
+            Dim systemNode As New TreeNode(cs.Name)
+            systemNode.Name = cs.ID
+            systemNode.Tag = cs
             For Each sec In cs.Sections
-                Dim t2 As New TreeNode(sec.Name)
-                t2.Name = sec.ID
-                t2.Tag = sec
-                t1.Nodes.Add(t2)
+                Dim sectionNode As New TreeNode(sec.Name)
+                sectionNode.Name = sec.ID
+                sectionNode.Tag = sec
+                systemNode.Nodes.Add(sectionNode)
                 For Each el In sec.Elements
-                    Dim t3 As New TreeNode("[" & el.Code & "] " & el.Name)
-                    t3.Name = el.ID
-                    t3.Tag = el
-                    t2.Nodes.Add(t3)
+                    Dim elementNode As New TreeNode("[" & el.Code & "] " & el.Name)
+                    elementNode.Name = el.ID
+                    elementNode.Tag = el
+                    sectionNode.Nodes.Add(elementNode)
                 Next
             Next
-            Me.TreeView1.Nodes.Add(t1)
+            Me.TreeView1.Nodes.Add(systemNode)
         Next
         If keyToSelect IsNot Nothing AndAlso keyToSelect.Length > 0 Then
             Dim TN() As TreeNode
@@ -515,16 +515,16 @@ Public Class ContainmentMan
         ' Every new system starts with one section, with 20% spare and one level.
         cs.Sections.Add(sec)
         _main.ContainmentSystems.Add(cs)
-        Dim t1 As New TreeNode(cs.Name)
-        t1.Name = cs.ID
-        t1.Tag = cs
-        Dim t2 As New TreeNode(sec.Name)
-        t2.Name = sec.ID
-        t2.Tag = sec
-        t1.Nodes.Add(t2)
+        Dim systemNode As New TreeNode(cs.Name)
+        systemNode.Name = cs.ID
+        systemNode.Tag = cs
+        Dim sectionNode As New TreeNode(sec.Name)
+        sectionNode.Name = sec.ID
+        sectionNode.Tag = sec
+        systemNode.Nodes.Add(sectionNode)
 
-        Me.TreeView1.Nodes.Add(t1)
-        Me.TreeView1.SelectedNode = t1
+        Me.TreeView1.Nodes.Add(systemNode)
+        Me.TreeView1.SelectedNode = systemNode
     End Sub
 
     Private Sub ToolStripButtonSection_Click(sender As Object, e As EventArgs) Handles ToolStripButtonSection.Click
@@ -533,29 +533,29 @@ Public Class ContainmentMan
             ' suitable selected records nothing.
             ContElEditorBeforeChange()
             Dim cs As ContainmentSystem = If(TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSection, Me.TreeView1.SelectedNode.Parent.Tag, Me.TreeView1.SelectedNode.Tag)
-            Dim t1 As TreeNode = If(TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSection, Me.TreeView1.SelectedNode.Parent, Me.TreeView1.SelectedNode)
+            Dim systemNode As TreeNode = If(TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSection, Me.TreeView1.SelectedNode.Parent, Me.TreeView1.SelectedNode)
             Dim sec As New ContainmentSection
             sec.Name = "S" & cs.Sections.Count + 1
             sec.Levels = 1
             sec.PercentAllowance = 20
             sec.ID = Functions.getGUID(False)
             cs.Sections.Add(sec)
-            Dim t2 As New TreeNode(sec.Name)
-            t2.Name = sec.ID
-            t2.Tag = sec
-            t1.Nodes.Add(t2)
-            Me.TreeView1.SelectedNode = t2
+            Dim sectionNode As New TreeNode(sec.Name)
+            sectionNode.Name = sec.ID
+            sectionNode.Tag = sec
+            systemNode.Nodes.Add(sectionNode)
+            Me.TreeView1.SelectedNode = sectionNode
         End If
     End Sub
 
     Private Sub ToolStripButtonAddElement_Click(sender As Object, e As EventArgs) Handles ToolStripButtonAddElement.Click
         If Not Me.TreeView1.SelectedNode Is Nothing AndAlso (TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSection OrElse TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentElement) Then
             ContElEditorBeforeChange()
-            Dim cc As ContainmentSection = If(TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentElement, Me.TreeView1.SelectedNode.Parent.Tag, Me.TreeView1.SelectedNode.Tag)
-            Dim t1 As TreeNode = If(TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentElement, Me.TreeView1.SelectedNode.Parent, Me.TreeView1.SelectedNode)
+            Dim section As ContainmentSection = If(TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentElement, Me.TreeView1.SelectedNode.Parent.Tag, Me.TreeView1.SelectedNode.Tag)
+            Dim sectionNode As TreeNode = If(TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentElement, Me.TreeView1.SelectedNode.Parent, Me.TreeView1.SelectedNode)
             Dim cse As New ContainmentElement
-            cse.Name = "Element " & cc.Elements.Count + 1
-            cse.Code = "E" & cc.Elements.Count + 1
+            cse.Name = "Element " & section.Elements.Count + 1
+            cse.Code = "E" & section.Elements.Count + 1
             cse.Level = 1
             cse.ParallelRuns = 1
             cse.NoOfCables = 1
@@ -563,12 +563,12 @@ Public Class ContainmentMan
             cse.CableDiameter = 27
             cse.Type = ContainmentElement.EnumContainmentElementType.Cable
             cse.ID = Functions.getGUID(False)
-            cc.Elements.Add(cse)
-            Dim t2 As New TreeNode("[" & cse.Code & "] " & cse.Name)
-            t2.Name = cse.ID
-            t2.Tag = cse
-            t1.Nodes.Add(t2)
-            Me.TreeView1.SelectedNode = t2
+            section.Elements.Add(cse)
+            Dim elementNode As New TreeNode("[" & cse.Code & "] " & cse.Name)
+            elementNode.Name = cse.ID
+            elementNode.Tag = cse
+            sectionNode.Nodes.Add(elementNode)
+            Me.TreeView1.SelectedNode = elementNode
         End If
     End Sub
 
@@ -621,14 +621,14 @@ Public Class ContainmentMan
         If Not Me.TreeView1.SelectedNode Is Nothing Then
             ContElEditorBeforeChange()
             If TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentElement Then
-                Dim cc As ContainmentSection = Me.TreeView1.SelectedNode.Parent.Tag
+                Dim section As ContainmentSection = Me.TreeView1.SelectedNode.Parent.Tag
                 Dim el As ContainmentElement = Me.TreeView1.SelectedNode.Tag
-                Dim i As Integer = cc.Elements.IndexOf(el)
+                Dim i As Integer = section.Elements.IndexOf(el)
                 ' A move is a removal and a reinsert one place earlier. RebuildTree then reselects
                 ' the moved item by ID.
                 If i > 0 Then
-                    cc.Elements.RemoveAt(i)
-                    cc.Elements.Insert(i - 1, el)
+                    section.Elements.RemoveAt(i)
+                    section.Elements.Insert(i - 1, el)
                     RebuildTree(el.ID)
                 End If
             ElseIf TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSection Then
@@ -655,13 +655,13 @@ Public Class ContainmentMan
         If Not Me.TreeView1.SelectedNode Is Nothing Then
             ContElEditorBeforeChange()
             If TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentElement Then
-                Dim cc As ContainmentSection = Me.TreeView1.SelectedNode.Parent.Tag
+                Dim section As ContainmentSection = Me.TreeView1.SelectedNode.Parent.Tag
                 Dim el As ContainmentElement = Me.TreeView1.SelectedNode.Tag
-                Dim i As Integer = cc.Elements.IndexOf(el)
+                Dim i As Integer = section.Elements.IndexOf(el)
                 ' The last item stays where it is.
-                If i < cc.Elements.Count - 1 Then
-                    cc.Elements.RemoveAt(i)
-                    cc.Elements.Insert(i + 1, el)
+                If i < section.Elements.Count - 1 Then
+                    section.Elements.RemoveAt(i)
+                    section.Elements.Insert(i + 1, el)
                     RebuildTree(el.ID)
                 End If
             ElseIf TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSection Then
@@ -739,37 +739,37 @@ Public Class ContainmentMan
         If Not Me.TreeView1.SelectedNode Is Nothing Then
             ContElEditorBeforeChange()
             If TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentElement Then
-                Dim cc As ContainmentSection = Me.TreeView1.SelectedNode.Parent.Tag
+                Dim section As ContainmentSection = Me.TreeView1.SelectedNode.Parent.Tag
                 ' A copy goes to the end of the same parent, with "Copy " in front of its name.
                 Dim el As ContainmentElement = Me.TreeView1.SelectedNode.Tag.Clone
                 el.Name = "Copy " & el.Name
-                cc.Elements.Add(el)
-                Dim t1 As New TreeNode("[" & el.Code & "] " & el.Name)
-                t1.Name = el.ID
-                t1.Tag = el
-                Me.TreeView1.SelectedNode.Parent.Nodes.Add(t1)
-                Me.TreeView1.SelectedNode = t1
+                section.Elements.Add(el)
+                Dim elementNode As New TreeNode("[" & el.Code & "] " & el.Name)
+                elementNode.Name = el.ID
+                elementNode.Tag = el
+                Me.TreeView1.SelectedNode.Parent.Nodes.Add(elementNode)
+                Me.TreeView1.SelectedNode = elementNode
             ElseIf TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSection Then
                 Dim cs As ContainmentSystem = Me.TreeView1.SelectedNode.Parent.Tag
-                Dim cc As ContainmentSection = Me.TreeView1.SelectedNode.Tag.Clone
-                cc.Name = "Copy " & cc.Name
-                cs.Sections.Add(cc)
-                Dim t1 As New TreeNode(cc.Name)
-                t1.Name = cc.ID
-                t1.Tag = cc
-                Me.TreeView1.SelectedNode.Parent.Nodes.Add(t1)
-                Me.TreeView1.SelectedNode = t1
+                Dim section As ContainmentSection = Me.TreeView1.SelectedNode.Tag.Clone
+                section.Name = "Copy " & section.Name
+                cs.Sections.Add(section)
+                Dim sectionNode As New TreeNode(section.Name)
+                sectionNode.Name = section.ID
+                sectionNode.Tag = section
+                Me.TreeView1.SelectedNode.Parent.Nodes.Add(sectionNode)
+                Me.TreeView1.SelectedNode = sectionNode
                 ' The whole tree is rebuilt so the copied section's elements get nodes too.
-                RebuildTree(cc.ID)
+                RebuildTree(section.ID)
             ElseIf TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSystem Then
                 Dim cs As ContainmentSystem = Me.TreeView1.SelectedNode.Tag.Clone
                 cs.Name = "Copy " & cs.Name
                 Me._main.ContainmentSystems.Add(cs)
-                Dim t1 As New TreeNode(cs.Name)
-                t1.Name = cs.ID
-                t1.Tag = cs
-                Me.TreeView1.Nodes.Add(t1)
-                Me.TreeView1.SelectedNode = t1
+                Dim systemNode As New TreeNode(cs.Name)
+                systemNode.Name = cs.ID
+                systemNode.Tag = cs
+                Me.TreeView1.Nodes.Add(systemNode)
+                Me.TreeView1.SelectedNode = systemNode
                 RebuildTree(cs.ID)
             End If
         End If
