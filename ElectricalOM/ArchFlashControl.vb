@@ -528,13 +528,13 @@ Public Class ArchFlashControl
         vDoc.Model.Entities.Add(rect)
 
 
-        Dim d1 As New vdLine(vDoc, New gPoint(0, 0), New gPoint(0, schemrobox))
-        vDoc.Model.Entities.Add(d1)
+        Dim axisLine As New vdLine(vDoc, New gPoint(0, 0), New gPoint(0, schemrobox))
+        vDoc.Model.Entities.Add(axisLine)
 
 
-        Dim pp As New gPoint(distance_worker, schemrobox / 2)
+        Dim workerPoint As New gPoint(distance_worker, schemrobox / 2)
 
-        Dim INS As vdInsert = New vdInsert(vDoc, vDoc.Blocks.FindName("worker"), pp, 0, 1500, 1500, 1)
+        Dim INS As vdInsert = New vdInsert(vDoc, vDoc.Blocks.FindName("worker"), workerPoint, 0, 1500, 1500, 1)
         vDoc.Model.Entities.Add(INS)
 
 
@@ -548,18 +548,18 @@ Public Class ArchFlashControl
 
 
         'restricted boundary
-        Dim arc1 As New vdFigures.vdArc(vDoc, New gPoint(0, schemrobox / 2), restricted_boundary, Math.PI * 3 / 2, Math.PI / 2)
-        arc1.PenColor.SystemColor = Color.Red
-        vDoc.Model.Entities.Add(arc1)
+        Dim restrictedArc As New vdFigures.vdArc(vDoc, New gPoint(0, schemrobox / 2), restricted_boundary, Math.PI * 3 / 2, Math.PI / 2)
+        restrictedArc.PenColor.SystemColor = Color.Red
+        vDoc.Model.Entities.Add(restrictedArc)
 
         'arc_boundary
-        Dim arc2 As New vdFigures.vdArc(vDoc, New gPoint(0, schemrobox / 2), arc_boundary, Math.PI * 3 / 2, Math.PI / 2)
-        arc2.PenColor.SystemColor = Color.Blue
-        vDoc.Model.Entities.Add(arc2)
+        Dim boundaryArc As New vdFigures.vdArc(vDoc, New gPoint(0, schemrobox / 2), arc_boundary, Math.PI * 3 / 2, Math.PI / 2)
+        boundaryArc.PenColor.SystemColor = Color.Blue
+        vDoc.Model.Entities.Add(boundaryArc)
 
-        Dim arc3 As New vdFigures.vdArc(vDoc, New gPoint(0, schemrobox / 2), arc_schematic, Math.PI * 3 / 2, Math.PI / 2)
-        arc3.PenWidth = 0.1
-        vDoc.Model.Entities.Add(arc3)
+        Dim schematicArc As New vdFigures.vdArc(vDoc, New gPoint(0, schemrobox / 2), arc_schematic, Math.PI * 3 / 2, Math.PI / 2)
+        schematicArc.PenWidth = 0.1
+        vDoc.Model.Entities.Add(schematicArc)
 
         Dim trim As New vdSelection
         trim.Name = "Trim"
@@ -568,21 +568,21 @@ Public Class ArchFlashControl
         vDoc.Selections.Add(trim)
 
 
-        trim.Add(arc1)
-        trim.Add(arc2)
-        trim.Add(arc3)
+        trim.Add(restrictedArc)
+        trim.Add(boundaryArc)
+        trim.Add(schematicArc)
         trim.Add(rect)
 
         ' Each arc is trimmed at its top and bottom against the selection that includes the frame.
-        vDoc.CommandAction.CmdTrim(trim, New Object() {arc1, New gPoint(arc1.Center.x, arc1.BoundingBox.Max.y)})
-        vDoc.CommandAction.CmdTrim(trim, New Object() {arc1, New gPoint(arc1.Center.x, arc1.BoundingBox.Min.y)})
+        vDoc.CommandAction.CmdTrim(trim, New Object() {restrictedArc, New gPoint(restrictedArc.Center.x, restrictedArc.BoundingBox.Max.y)})
+        vDoc.CommandAction.CmdTrim(trim, New Object() {restrictedArc, New gPoint(restrictedArc.Center.x, restrictedArc.BoundingBox.Min.y)})
 
-        vDoc.CommandAction.CmdTrim(trim, New Object() {arc2, New gPoint(arc2.Center.x, arc2.BoundingBox.Max.y)})
-        vDoc.CommandAction.CmdTrim(trim, New Object() {arc2, New gPoint(arc2.Center.x, arc2.BoundingBox.Min.y)})
+        vDoc.CommandAction.CmdTrim(trim, New Object() {boundaryArc, New gPoint(boundaryArc.Center.x, boundaryArc.BoundingBox.Max.y)})
+        vDoc.CommandAction.CmdTrim(trim, New Object() {boundaryArc, New gPoint(boundaryArc.Center.x, boundaryArc.BoundingBox.Min.y)})
 
 
-        vDoc.CommandAction.CmdTrim(trim, New Object() {arc3, New gPoint(arc3.Center.x, arc3.BoundingBox.Max.y)})
-        vDoc.CommandAction.CmdTrim(trim, New Object() {arc3, New gPoint(arc3.Center.x, arc3.BoundingBox.Min.y)})
+        vDoc.CommandAction.CmdTrim(trim, New Object() {schematicArc, New gPoint(schematicArc.Center.x, schematicArc.BoundingBox.Max.y)})
+        vDoc.CommandAction.CmdTrim(trim, New Object() {schematicArc, New gPoint(schematicArc.Center.x, schematicArc.BoundingBox.Min.y)})
 
         vDoc.ZoomExtents()
         vDoc.ViewCenter *= 1.05
@@ -813,8 +813,8 @@ Public Class ArchFlashControl
 
         radius = radius / 1.5
 
-        Dim p2 As New gPoint()
-        Dim p3 As New gPoint()
+        Dim legendUpperLeft As New gPoint()
+        Dim legendLowerRight As New gPoint()
 
         If Not restricted_boundary_figure Is Nothing Then
 
@@ -833,12 +833,12 @@ Public Class ArchFlashControl
 
             ' A throwaway circle at the R row position supplies the legend's upper-left corner.
             ' Rows step down by 2.5 radius: R, L, A, W, then plasma at 10 radius.
-            p2 = New vdCircle(vDoc, New gPoint(schemrobox - xs, schemrobox - 1 * radius / 4), radius).BoundingBox.UpperLeft
+            legendUpperLeft = New vdCircle(vDoc, New gPoint(schemrobox - xs, schemrobox - 1 * radius / 4), radius).BoundingBox.UpperLeft
 
         Else
 
             ' Without an R row the legend starts at the L row position.
-            p2 = New vdCircle(vDoc, New gPoint(schemrobox - xs, schemrobox - 1 * radius / 4 - 2.5 * radius), radius).BoundingBox.UpperLeft
+            legendUpperLeft = New vdCircle(vDoc, New gPoint(schemrobox - xs, schemrobox - 1 * radius / 4 - 2.5 * radius), radius).BoundingBox.UpperLeft
 
         End If
 
@@ -860,7 +860,7 @@ Public Class ArchFlashControl
         ElseIf restricted_boundary_figure Is Nothing Then
 
             ' With neither R nor L the legend starts at the A row.
-            p2 = New vdCircle(vDoc, New gPoint(schemrobox - xs, schemrobox - 1 * radius / 4 - 5 * radius), radius).BoundingBox.UpperLeft
+            legendUpperLeft = New vdCircle(vDoc, New gPoint(schemrobox - xs, schemrobox - 1 * radius / 4 - 5 * radius), radius).BoundingBox.UpperLeft
 
         End If
 
@@ -885,7 +885,7 @@ Public Class ArchFlashControl
 
         Dim t9 As New vdText(vDoc, "Working Distance", c8.Center + New gPoint(c8.Radius * 1.5, 0), radius, VdConstHorJust.VdTextHorLeft, VdConstVerJust.VdTextVerCen, Nothing)
         vDoc.Model.Entities.Add(t9)
-        p3 = t9.BoundingBox.LowerRight
+        legendLowerRight = t9.BoundingBox.LowerRight
 
 
         Dim c9 As New vdCircle(vDoc, New gPoint(schemrobox - xs, schemrobox - 1 * radius / 4 - 10 * radius), radius)
@@ -895,15 +895,15 @@ Public Class ArchFlashControl
 
         Dim t10 As New vdText(vDoc, "Arc Flash Plasma", c9.Center + New gPoint(c9.Radius * 1.5, 0), radius, VdConstHorJust.VdTextHorLeft, VdConstVerJust.VdTextVerCen, Nothing)
         vDoc.Model.Entities.Add(t10)
-        p3 = t10.BoundingBox.LowerRight
+        legendLowerRight = t10.BoundingBox.LowerRight
 
         ' Pad the legend box by one marker radius on every side.
-        p2.x -= radius / 1
-        p2.y += radius / 1
-        p3.x += radius / 1
-        p3.y -= radius / 1
+        legendUpperLeft.x -= radius / 1
+        legendUpperLeft.y += radius / 1
+        legendLowerRight.x += radius / 1
+        legendLowerRight.y -= radius / 1
 
-        Dim rectlegend As New vdRect(vDoc, New gPoint(p2.x, p3.y), p3.x - p2.x, p2.y - p3.y, 0)
+        Dim rectlegend As New vdRect(vDoc, New gPoint(legendUpperLeft.x, legendLowerRight.y), legendLowerRight.x - legendUpperLeft.x, legendUpperLeft.y - legendLowerRight.y, 0)
 
         rectlegend.Width *= 1.1
         rectlegend.HatchProperties = New vdHatchProperties(VdConstFill.VdFillModeSolid)
@@ -939,9 +939,9 @@ Public Class ArchFlashControl
         ' pixel and the image is 1200 to 2500 px on a side.
         Dim pwidth As Double = schemrobox
 
-        Dim image2 As Bitmap = New Bitmap(CInt(pwidth), CInt(pheight), BitmapWrapper.DefaultPixelFormat)
+        Dim diagramBitmap As Bitmap = New Bitmap(CInt(pwidth), CInt(pheight), BitmapWrapper.DefaultPixelFormat)
 
-        Dim gr As Graphics = Graphics.FromImage(image2)
+        Dim gr As Graphics = Graphics.FromImage(diagramBitmap)
 
         prt.DrawToGraphics(gr, New Rectangle(0, 0, CInt(pwidth), CInt(pheight)), 25.4F)
 
@@ -952,7 +952,7 @@ Public Class ArchFlashControl
         drawing.Dispose()
 
 
-        Return image2
+        Return diagramBitmap
 
     End Function
 
