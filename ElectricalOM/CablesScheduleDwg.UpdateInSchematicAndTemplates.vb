@@ -166,8 +166,7 @@ Partial Public Class CablesScheduleDwg
 
                             If Not options Is Nothing Then
                                 For Each option_ In options
-                                    Dim str1 = getStringFromPanelDetail(CInt(option_))
-                                    CheckedListBox2.Items.Add(str1, True)
+                                    CheckedListBox2.Items.Add(getStringFromPanelDetail(CInt(option_)), True)
                                 Next
                             End If
                         End If
@@ -182,8 +181,7 @@ Partial Public Class CablesScheduleDwg
 
                             If Not options Is Nothing Then
                                 For Each option_ In options
-                                    Dim str = getStringFromAny(CInt(option_))
-                                    _checklist.Items.Add(str, True)
+                                    _checklist.Items.Add(getStringFromAny(CInt(option_)), True)
                                 Next
                             End If
                         End If
