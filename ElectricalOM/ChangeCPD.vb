@@ -418,8 +418,7 @@ Public Class ChangeCPD
             If PDDescriptionsSC.Item(2).Contains("Delayed") Then
                 st = "(S)"
             End If
-            Dim temp As String = ""
-            getProtectionDescription = getProtectionDescription & temp & "mA" & st
+            getProtectionDescription = getProtectionDescription & "mA" & st
             If PDDescriptionsSC.Item(2).Contains("Type B") Or PDDescriptionsSC.Item(2).Contains("Type 2") Or PDDescriptionsSC.Item(2).Contains("type B") Or PDDescriptionsSC.Item(2).Contains("type 2") Then
                 getProtectionDescription = getProtectionDescription & " B"
             ElseIf PDDescriptionsSC.Item(2).Contains("Type C") Or PDDescriptionsSC.Item(2).Contains("Type 3") Or PDDescriptionsSC.Item(2).Contains("type C") Or PDDescriptionsSC.Item(2).Contains("type 3") Then
