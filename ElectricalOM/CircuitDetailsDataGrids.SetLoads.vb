@@ -207,8 +207,7 @@ Partial Public Class CircuitDetailsDataGrids
                                         Continue For
                                     End If
                                     If newVal > 0 Then
-                                        Dim tmpNewVal As Double = CB_element.VoltsPhase
-                                        newVal = newVal * tmpNewVal / 1000
+                                        newVal = newVal * CB_element.VoltsPhase / 1000
                                         cb.PreDefineLoad_L1_Prop = If(CB_element.type = 3 OrElse CB_element.PhPhHasL1 OrElse CB_element.Color = Color.Sienna, newVal, 0)
                                         cb.PreDefineLoad_L2_Prop = If(CB_element.type = 3 OrElse CB_element.PhPhHasL2 OrElse CB_element.Color = Color.Black, newVal, 0)
                                         cb.PreDefineLoad_L3_Prop = If(CB_element.type = 3 OrElse CB_element.PhPhHasL3 OrElse CB_element.Color = Color.Gray, newVal, 0)
