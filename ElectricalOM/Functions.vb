@@ -291,10 +291,8 @@ Partial Module Functions
 
     Public Function getRCDTimeObs(ByVal PDDescriptorEARTH1 As String, ByVal PDDescriptorEARTH2 As String, ByVal PDDescriptorEARTH3 As String, ByVal ef As Double) As Double
         If PDDescriptorEARTH1 = "Generic" Then
-            Dim tType As String = ""
-            Dim rcdType As String = tType
-            Dim I As Double = 0
-            Dim Ispec As Double = I
+            Dim rcdType As String = ""
+            Dim Ispec As Double = 0
             Dim TResponse As Double = 0.15
             ' The fault current is scaled by 1000 before it is compared with multiples of Ispec.
             ef *= 1000
@@ -323,8 +321,7 @@ Partial Module Functions
             Dim t As Double ' msec
             ef *= 1000
             t = 150
-            Dim I As Double = 0
-            Dim Ispec As Double = I
+            Dim Ispec As Double = 0
             If ef >= 5 * Ispec Then
 
             End If
