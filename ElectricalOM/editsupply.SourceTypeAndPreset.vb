@@ -390,8 +390,7 @@ Partial Public Class editsupply
             If (TextBoxXef.Text.Length = 0) Then Xef = supply.Xe_earth Else Xef = If(TextBoxXef.Text = CStr(System.Math.Round(Xef, 6)), XefOriginal, CDbl(TextBoxXef.Text))
         End If
         ' For presets the earth fault loop is taken equal to the phase-neutral loop.
-        Dim isisef_ As Boolean = (ComboBox4.SelectedIndex <= 2)
-        If (isisef_) Then
+        If (ComboBox4.SelectedIndex <= 2) Then
             Ief = Ipn : Ref = Rpn : Xef = Xpn
         End If
         ' These snapshots hold the source-only values, taken before any feeder cable impedance is
