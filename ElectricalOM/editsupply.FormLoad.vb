@@ -362,8 +362,7 @@ Partial Public Class editsupply
             End If
             ' The PSCC group is widened by 10 and the neutral group hidden for non-external
             ' supplies.
-            Dim G As GroupBox = GroupBoxIp
-            G.Width += 10
+            GroupBoxIp.Width += 10
             GroupBoxIpn.Visible = False
             ComboBox1.Items.Add("35mm² Al")
 
