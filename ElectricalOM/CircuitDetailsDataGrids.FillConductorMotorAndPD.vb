@@ -400,74 +400,74 @@ Partial Public Class CircuitDetailsDataGrids
                             Next
                         End If
                     ElseIf dg Is Me.DataGridViewLoad Then
-                        Dim addRow1 As Boolean = Not element.InverterLoad
+                        Dim addRow As Boolean = Not element.InverterLoad
                         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.device Then
                             If element.TypeElement.IsPFC Then
-                                addRow1 = False
+                                addRow = False
                             ElseIf element.SPD Then
-                                addRow1 = False
+                                addRow = False
                             End If
                         End If
-                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow1 = False
-                        If addRow1 Then popLoad(dg, element, HighLight, level)
+                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow = False
+                        If addRow Then popLoad(dg, element, HighLight, level)
                     ElseIf dg Is Me.DataGridViewConsumption Then
-                        Dim addRow2 As Boolean = Not element.InverterLoad
+                        Dim addRow As Boolean = Not element.InverterLoad
                         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.device Then
                             If element.TypeElement.IsPFC Then
-                                addRow2 = False
+                                addRow = False
                             ElseIf element.SPD Then
-                                addRow2 = False
+                                addRow = False
                             End If
                         End If
-                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow2 = False
-                        If addRow2 Then popConsumption(dg, element, HighLight, level)
+                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow = False
+                        If addRow Then popConsumption(dg, element, HighLight, level)
                     ElseIf dg Is Me.DataGridViewVD Then
-                        Dim addRow6 As Boolean = element.IsActive
+                        Dim addRow As Boolean = element.IsActive
                         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.device Then
                             If element.TypeElement.IsSpare Then
-                                addRow6 = False
+                                addRow = False
                             End If
                         ElseIf element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db Then
                             If CType(element, db).HideConductor Then
-                                addRow6 = False
+                                addRow = False
                             End If
                         End If
-                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow6 = False
-                        If addRow6 Then popVD(dg, element, HighLight, level)
+                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow = False
+                        If addRow Then popVD(dg, element, HighLight, level)
                     ElseIf dg Is Me.DataGridViewConductor Then
-                        Dim addRow3 As Boolean = True
+                        Dim addRow As Boolean = True
                         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db AndAlso CType(element, db).HideConductor Then
-                            addRow3 = False
+                            addRow = False
                         ElseIf element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.device AndAlso element.kind = "1000" Then
-                            addRow3 = False
+                            addRow = False
                         End If
-                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow3 = False
-                        If addRow3 Then popConductor(dg, element, HighLight, level)
+                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow = False
+                        If addRow Then popConductor(dg, element, HighLight, level)
                     ElseIf dg Is Me.DataGridViewPD Then
-                        Dim addRow7 As Boolean = True
+                        Dim addRow As Boolean = True
                         If TypeOf element Is db Then
                             If CType(element, db).BusBarTrunkingSection Then
-                                addRow7 = False
+                                addRow = False
                             End If
                         End If
-                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow7 = False
-                        If addRow7 Then popPD(dg, element, HighLight, level)
+                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow = False
+                        If addRow Then popPD(dg, element, HighLight, level)
                     ElseIf dg Is Me.DataGridViewCorrectionFactors Then
-                        Dim addRow9 As Boolean = True
+                        Dim addRow As Boolean = True
                         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.device AndAlso element._kind = "1000" Then
-                            addRow9 = False
+                            addRow = False
                         End If
-                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow9 = False
-                        If addRow9 Then popCorrectionFactors(dg, element, HighLight, level)
+                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow = False
+                        If addRow Then popCorrectionFactors(dg, element, HighLight, level)
                     ElseIf dg Is Me.DataGridViewMotor Then
-                        Dim addRow5 As Boolean = False
+                        Dim addRow As Boolean = False
                         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.device Then
                             If Not element.TypeElement Is Nothing AndAlso element.TypeElement.IsMotor Then
-                                addRow5 = True
+                                addRow = True
                             End If
                         End If
-                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow5 = False
-                        If addRow5 Then popMotor(dg, element, HighLight, level)
+                        If GlobalData.CircuitDetailsShowElementsWithWarnings AndAlso Not element.HasWarnings Then addRow = False
+                        If addRow Then popMotor(dg, element, HighLight, level)
                     ElseIf dg Is Me.DataGridViewRevit Then
                         If element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.db OrElse element.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.device Then
                             popRevit(dg, element, HighLight, level)
