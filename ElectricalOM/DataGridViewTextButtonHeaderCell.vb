@@ -124,7 +124,7 @@ Public Class DatagridViewTextButtonHeaderCell
         'Draw the cell without the button
         paintParts = paintParts And Not System.Windows.Forms.DataGridViewPaintParts.ContentForeground
         ' The first pass draws background and borders but leaves out the header caption.
-        MyBase.Paint(graphics, clipBounds, cellBounds, rowIndex, dataGridViewElementState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, CType(paintParts, System.Windows.Forms.DataGridViewPaintParts))
+        MyBase.Paint(graphics, clipBounds, cellBounds, rowIndex, dataGridViewElementState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, paintParts)
 
         'Adjust for the button alignment
         Select Case Me._ButtonAlignment
