@@ -391,9 +391,9 @@ Partial Module Functions
             ElseIf TypeOf cont Is GroupBox Then
                 lines.Add(CType(cont, GroupBox).Name & ".Text = """ & CType(cont, GroupBox).Text & """ '" & CType(cont, GroupBox).Text)
             ElseIf TypeOf cont Is CheckBox Then
-                lines.Add(CType(cont, Control).Name & ".Text = """ & CType(cont, CheckBox).Text & """ '" & CType(cont, CheckBox).Text)
+                lines.Add(cont.Name & ".Text = """ & CType(cont, CheckBox).Text & """ '" & CType(cont, CheckBox).Text)
             ElseIf TypeOf cont Is TabPage Then
-                lines.Add(CType(cont, Control).Name & ".Text = """ & CType(cont, TabPage).Text & """ '" & CType(cont, TabPage).Text)
+                lines.Add(cont.Name & ".Text = """ & CType(cont, TabPage).Text & """ '" & CType(cont, TabPage).Text)
             ElseIf TypeOf cont Is MenuStrip Then
                 createLangMenu(FormName, CType(cont, Object))
             ElseIf TypeOf cont Is ContextMenuStrip Then
