@@ -1518,9 +1518,9 @@ Module Electrical2OMeditionImport
                 ' Closes the untouched starting window. Only a first main window whose isSave is
                 ' not "*" is closed; windows with unsaved changes stay open.
                 For Each eachForm As System.Windows.Forms.Form In _MainForm.MdiChildren
-                    Dim M As main = eachForm
-                    If M.isSave <> "*" And M.isFirstMain Then
-                        M.Close()
+                    Dim childMain As main = eachForm
+                    If childMain.isSave <> "*" And childMain.isFirstMain Then
+                        childMain.Close()
                     End If
                 Next
 
@@ -1724,9 +1724,9 @@ Module Electrical2OMeditionImport
                                     End Try
                                     ' Only supplies created from scratch get a new layer here,
                                     ' followed by the page post operation.
-                                    Dim ss = supply_node.ExtendedTag
-                                    new_main._schematics_control._ptr_root._create_layer(ss, True, True)
-                                    ss._page_post_op()
+                                    Dim supplyTag = supply_node.ExtendedTag
+                                    new_main._schematics_control._ptr_root._create_layer(supplyTag, True, True)
+                                    supplyTag._page_post_op()
                                 Else
                                     new_main.TreeView1.Nodes.Add(supply_node)
                                 End If
