@@ -25,7 +25,7 @@ Partial Public Class ElementStatusEditor
 
     Public Sub New(ByVal m As main)
         _main = m
-        Dim gr = Electrical2OMeditionFunctions.lang = "_en"
+        Dim isEnglish = Electrical2OMeditionFunctions.lang = "_en"
 
         ' ----- Builds the GUI controls -----
         AutoScaleDimensions = New Drawing.SizeF(96.0!, 96.0!)
@@ -37,29 +37,29 @@ Partial Public Class ElementStatusEditor
         MinimizeBox = False
         ShowInTaskbar = False
         StartPosition = FormStartPosition.CenterParent
-        Text = If(gr, "Element statuses", "Καταστάσεις στοιχείων")
+        Text = If(isEnglish, "Element statuses", "Καταστάσεις στοιχείων")
 
         Grid = New DataGridView() With {.Location = New Point(12, 12), .Size = New Size(400, 270),
             .AllowUserToAddRows = False, .AllowUserToDeleteRows = False, .AllowUserToResizeRows = False,
             .RowHeadersVisible = False, .MultiSelect = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect,
             .BackgroundColor = SystemColors.Window, .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill,
             .EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2}
-        Grid.Columns.Add(New DataGridViewTextBoxColumn() With {.HeaderText = If(gr, "Status", "Κατάσταση"),
+        Grid.Columns.Add(New DataGridViewTextBoxColumn() With {.HeaderText = If(isEnglish, "Status", "Κατάσταση"),
             .FillWeight = 50, .MaxInputLength = 100, .SortMode = DataGridViewColumnSortMode.NotSortable})
-        Grid.Columns.Add(New DataGridViewImageColumn() With {.HeaderText = If(gr, "Colour", "Χρώμα"),
+        Grid.Columns.Add(New DataGridViewImageColumn() With {.HeaderText = If(isEnglish, "Colour", "Χρώμα"),
             .FillWeight = 15, .ImageLayout = DataGridViewImageCellLayout.Normal})
-        Grid.Columns.Add(New DataGridViewCheckBoxColumn() With {.HeaderText = If(gr, "Standard colour", "Κανονικό χρώμα"),
+        Grid.Columns.Add(New DataGridViewCheckBoxColumn() With {.HeaderText = If(isEnglish, "Standard colour", "Κανονικό χρώμα"),
             .FillWeight = 20})
-        Grid.Columns.Add(New DataGridViewTextBoxColumn() With {.HeaderText = If(gr, "Elements", "Στοιχεία"),
+        Grid.Columns.Add(New DataGridViewTextBoxColumn() With {.HeaderText = If(isEnglish, "Elements", "Στοιχεία"),
             .FillWeight = 15, .ReadOnly = True, .SortMode = DataGridViewColumnSortMode.NotSortable})
 
-        AddButton = New Button() With {.Text = If(gr, "Add", "Προσθήκη"), .Size = New Size(90, 25), .FlatStyle = FlatStyle.Popup}
-        DeleteButton = New Button() With {.Text = If(gr, "Delete", "Διαγραφή"), .Size = New Size(90, 25), .FlatStyle = FlatStyle.Popup}
-        LegendButton = New Button() With {.Text = If(gr, "Legend", "Υπόμνημα"), .Size = New Size(90, 25), .FlatStyle = FlatStyle.Popup}
-        ImportButton = New Button() With {.Text = If(gr, "Import...", "Εισαγωγή..."), .Size = New Size(90, 25), .FlatStyle = FlatStyle.Popup}
-        ExportButton = New Button() With {.Text = If(gr, "Export...", "Εξαγωγή..."), .Size = New Size(90, 25), .FlatStyle = FlatStyle.Popup}
+        AddButton = New Button() With {.Text = If(isEnglish, "Add", "Προσθήκη"), .Size = New Size(90, 25), .FlatStyle = FlatStyle.Popup}
+        DeleteButton = New Button() With {.Text = If(isEnglish, "Delete", "Διαγραφή"), .Size = New Size(90, 25), .FlatStyle = FlatStyle.Popup}
+        LegendButton = New Button() With {.Text = If(isEnglish, "Legend", "Υπόμνημα"), .Size = New Size(90, 25), .FlatStyle = FlatStyle.Popup}
+        ImportButton = New Button() With {.Text = If(isEnglish, "Import...", "Εισαγωγή..."), .Size = New Size(90, 25), .FlatStyle = FlatStyle.Popup}
+        ExportButton = New Button() With {.Text = If(isEnglish, "Export...", "Εξαγωγή..."), .Size = New Size(90, 25), .FlatStyle = FlatStyle.Popup}
         OK_Button = New Button() With {.Text = "OK", .Size = New Size(75, 25), .FlatStyle = FlatStyle.Popup}
-        Cancel_Button = New Button() With {.Text = If(gr, "Cancel", "Άκυρο"), .Size = New Size(75, 25), .FlatStyle = FlatStyle.Popup, .DialogResult = DialogResult.Cancel}
+        Cancel_Button = New Button() With {.Text = If(isEnglish, "Cancel", "Άκυρο"), .Size = New Size(75, 25), .FlatStyle = FlatStyle.Popup, .DialogResult = DialogResult.Cancel}
 
         Controls.AddRange(New Control() {Grid, AddButton, DeleteButton, LegendButton, ImportButton, ExportButton, OK_Button, Cancel_Button})
 
@@ -157,8 +157,8 @@ Partial Public Class ElementStatusEditor
     End Sub
 
     Private Sub AddButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddButton.Click
-        Dim gr = Electrical2OMeditionFunctions.lang = "_en"
-        Dim s As New ElementStatus(_nextId, If(gr, "New status", "Νέα κατάσταση"), Color.Blue, False)
+        Dim isEnglish = Electrical2OMeditionFunctions.lang = "_en"
+        Dim s As New ElementStatus(_nextId, If(isEnglish, "New status", "Νέα κατάσταση"), Color.Blue, False)
         ' Ids only grow within the dialog and are never reused after a delete. If a deleted id
         ' were handed to a new status, elements still holding it would take on that status instead
         ' of being caught as orphans on OK.
@@ -172,16 +172,16 @@ Partial Public Class ElementStatusEditor
 
     Private Sub DeleteButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteButton.Click
         Dim s As ElementStatus = _selected() : If s Is Nothing Then Return
-        Dim gr = Electrical2OMeditionFunctions.lang = "_en"
+        Dim isEnglish = Electrical2OMeditionFunctions.lang = "_en"
         Dim used As Integer = _used(s)
         Dim msg As String
         If used > 0 Then
-            msg = If(gr, String.Format("Delete the status ""{0}""? Its {1} element(s) become {2}.", s.Name, used, ElementStatus.UndefinedName()), String.Format("Διαγραφή της κατάστασης ""{0}""; Τα {1} στοιχεία της γίνονται {2}.", s.Name, used, ElementStatus.UndefinedName()))
+            msg = If(isEnglish, String.Format("Delete the status ""{0}""? Its {1} element(s) become {2}.", s.Name, used, ElementStatus.UndefinedName()), String.Format("Διαγραφή της κατάστασης ""{0}""; Τα {1} στοιχεία της γίνονται {2}.", s.Name, used, ElementStatus.UndefinedName()))
         Else
-            msg = If(gr, String.Format("Delete the status ""{0}""?", s.Name), String.Format("Διαγραφή της κατάστασης ""{0}"";", s.Name))
+            msg = If(isEnglish, String.Format("Delete the status ""{0}""?", s.Name), String.Format("Διαγραφή της κατάστασης ""{0}"";", s.Name))
         End If
         ' The default button is No, so pressing Enter does not delete.
-        If MessageBox.Show(Me, msg, If(gr, "Delete", "Διαγραφή"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
+        If MessageBox.Show(Me, msg, If(isEnglish, "Delete", "Διαγραφή"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
             ' Only the working copy changes here. Elements using the status are reverted on OK,
             ' and Cancel leaves them untouched.
             _list.Remove(s)
@@ -190,14 +190,14 @@ Partial Public Class ElementStatusEditor
     End Sub
 
     Private Sub ImportButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImportButton.Click
-        Dim gr = Electrical2OMeditionFunctions.lang = "_en"
-        Using dlg As New OpenFileDialog() With {.Filter = If(gr, "Element statuses (*.xml)|*.xml", "Καταστάσεις στοιχείων (*.xml)|*.xml"), .Title = Text}
+        Dim isEnglish = Electrical2OMeditionFunctions.lang = "_en"
+        Using dlg As New OpenFileDialog() With {.Filter = If(isEnglish, "Element statuses (*.xml)|*.xml", "Καταστάσεις στοιχείων (*.xml)|*.xml"), .Title = Text}
             If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
             Dim imported As List(Of ElementStatus) = Nothing
             ' Any read failure counts the same as a file that is not a status list.
             Try : imported = ElementStatus.ReadList(dlg.FileName) : Catch : End Try
             If imported Is Nothing Then
-                MessageBox.Show(Me, If(gr, "The file is not a list of element statuses.", "Το αρχείο δεν είναι λίστα καταστάσεων στοιχείων."), Text, MessageBoxButtons.OK, MessageBoxIcon.Warning) : Return
+                MessageBox.Show(Me, If(isEnglish, "The file is not a list of element statuses.", "Το αρχείο δεν είναι λίστα καταστάσεων στοιχείων."), Text, MessageBoxButtons.OK, MessageBoxIcon.Warning) : Return
             End If
             For Each arq As ElementStatus In imported                                               'merge by the name
                 ' Names are matched ignoring case in the current culture. A match keeps its own Id
@@ -218,10 +218,10 @@ Partial Public Class ElementStatusEditor
     End Sub
 
     Private Sub ExportButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportButton.Click
-        Dim gr = Electrical2OMeditionFunctions.lang = "_en"
+        Dim isEnglish = Electrical2OMeditionFunctions.lang = "_en"
         ' Commits a name still being edited so that it is included in the file.
         Grid.EndEdit()
-        Using dlg As New SaveFileDialog() With {.Filter = If(gr, "Element statuses (*.xml)|*.xml", "Καταστάσεις στοιχείων (*.xml)|*.xml"), .Title = Text, .FileName = If(gr, "Element statuses.xml", "Καταστάσεις στοιχείων.xml")}
+        Using dlg As New SaveFileDialog() With {.Filter = If(isEnglish, "Element statuses (*.xml)|*.xml", "Καταστάσεις στοιχείων (*.xml)|*.xml"), .Title = Text, .FileName = If(isEnglish, "Element statuses.xml", "Καταστάσεις στοιχείων.xml")}
             If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
             Try
                 ElementStatus.ExportList(_list, dlg.FileName)
