@@ -59,16 +59,16 @@ Public Class CTDataForm
         MinimizeBox = False
         ShowInTaskbar = False
         StartPosition = FormStartPosition.CenterParent
-        ' greek is True when lang is "_en", and then the first text of each If is used.
-        Dim greek = Electrical2OMeditionFunctions.lang = "_en"
-        Text = If(greek, "CT data", "Στοιχεία CT")
+        ' isEnglish is True when lang is "_en", and then the first text of each If is used.
+        Dim isEnglish = Electrical2OMeditionFunctions.lang = "_en"
+        Text = If(isEnglish, "CT data", "Στοιχεία CT")
 
         'the data entry fields
-        Dim names() As String = If(greek, {"CT class", "Accuracy limit factor (ALF)", "Rated burden (VA)", "Knee point e.m.f. Ek (V)",
+        Dim names() As String = If(isEnglish, {"CT class", "Accuracy limit factor (ALF)", "Rated burden (VA)", "Knee point e.m.f. Ek (V)",
                                            "Secondary winding Rct (Ω)", "Connected burden Rb (Ω)"},
                                           {"Κλάση CT", "Συντελεστής ορίου ακρίβειας (ALF)", "Ονομαστικό φορτίο (VA)", "Τάση γονάτου Ek (V)",
                                            "Αντίσταση δευτερεύοντος Rct (Ω)", "Συνδεδεμένο φορτίο Rb (Ω)"})
-        Dim hints() As String = If(greek, {"", "IEC 61869-2 standard values: 5, 10, 15, 20, 30 (5P20 → 20)",
+        Dim hints() As String = If(isEnglish, {"", "IEC 61869-2 standard values: 5, 10, 15, 20, 30 (5P20 → 20)",
                                            "IEC 61869-2 standard values: 2.5, 5, 10, 15, 30 VA; 0 = not given",
                                            "Class PX / X: from the CT maker's data; 0 = not given",
                                            "From the CT maker (at 75 °C); 5 A CTs about 0.05-0.5 Ω, 1 A CTs about 1-10 Ω",
@@ -107,7 +107,7 @@ Public Class CTDataForm
         OK_Button.Location = New Point(552, 523)
         Cancel_Button.Size = New Size(75, 25)
         Cancel_Button.Location = New Point(633, 523)
-        Cancel_Button.Text = If(greek, "Cancel", "Άκυρο")
+        Cancel_Button.Text = If(isEnglish, "Cancel", "Άκυρο")
         Controls.Add(OK_Button)
         Controls.Add(Cancel_Button)
 
@@ -145,14 +145,14 @@ Public Class CTDataForm
 
     Private Sub CTDataForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim greek = Electrical2OMeditionFunctions.lang = "_en"
+        Dim isEnglish = Electrical2OMeditionFunctions.lang = "_en"
         If Data Is Nothing Then Data = New editsupply.CTData With {.ALF = 20}
 
         ' Filling sets Text and SelectedIndex, which raise _changed; the flag holds those back so
         ' _refresh runs once at the end.
         _filling = True
-        _class.Items.AddRange({If(greek, "5P / 10P (accuracy limit factor)", "5P / 10P (συντελεστής ορίου ακρίβειας)"),
-                               If(greek, "Class PX / class X (knee point e.m.f.)", "Κλάση PX / κλάση X (τάση γονάτου)")})
+        _class.Items.AddRange({If(isEnglish, "5P / 10P (accuracy limit factor)", "5P / 10P (συντελεστής ορίου ακρίβειας)"),
+                               If(isEnglish, "Class PX / class X (knee point e.m.f.)", "Κλάση PX / κλάση X (τάση γονάτου)")})
         ' Any CTClass other than 1 shows as 5P / 10P.
         _class.SelectedIndex = If(Data.CTClass = 1, 1, 0)
         ' ALF is shown as at least 1, the same floor that _chosen applies.
@@ -185,7 +185,7 @@ Public Class CTDataForm
 
     Private Sub _refresh()
 
-        Dim greek = Electrical2OMeditionFunctions.lang = "_en"
+        Dim isEnglish = Electrical2OMeditionFunctions.lang = "_en"
         Dim pxClass As Boolean = _class.SelectedIndex = 1
         ' Rows 1 and 2 are ALF and VA, and row 3 is Ek. Only the fields of the chosen class stay
         ' enabled.
@@ -204,7 +204,7 @@ Public Class CTDataForm
         Dim results As List(Of editsupply.CTCheckResult) = Preview?.Invoke(_chosen)
         _info.Clear()
         If results Is Nothing OrElse results.Count = 0 Then
-            _info.Text = If(greek, "No checks: the HV protection with the CT is not used.", "Χωρίς ελέγχους: η προστασία ΥΤ με CT δεν χρησιμοποιείται.")
+            _info.Text = If(isEnglish, "No checks: the HV protection with the CT is not used.", "Χωρίς ελέγχους: η προστασία ΥΤ με CT δεν χρησιμοποιείται.")
             Return
         End If
         ' Made once and reused on every refresh.
@@ -216,10 +216,10 @@ Public Class CTDataForm
             Dim status As String
             Dim statusColor As Color
             If r.Checked = False Then
-                status = If(greek, "[not checked] ", "[χωρίς έλεγχο] ")
+                status = If(isEnglish, "[not checked] ", "[χωρίς έλεγχο] ")
                 statusColor = SystemColors.GrayText
             ElseIf r.Fails Then
-                status = If(greek, "[FAILS] ", "[ΑΠΟΤΥΓΧΑΝΕΙ] ")
+                status = If(isEnglish, "[FAILS] ", "[ΑΠΟΤΥΓΧΑΝΕΙ] ")
                 statusColor = Color.FromArgb(200, 0, 0)
             Else
                 status = "[OK] "
