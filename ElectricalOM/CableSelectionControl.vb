@@ -119,26 +119,26 @@ Public Class CableSelectionControl
         Idential_cables_methods.Add("XLPE90/M/Cu_V22_2", {"AWAPVC70/S/Cu", "AWAXLPE90/S/Cu"})
 
         ' Indexes into cables, in display order.
-        Dim _icab As Integer() = {0, 94, 1, 2, 3, 4, 5, 6, 10, 11, 7, 8, 60}
-        Dim _contor As Integer = 0
-        For Each _ic As Integer In _icab
-            If (Not (_phase = 3 And cables(_ic).item("code") = "TWINPVC70/M/Cu")) Then
+        Dim cableOrder As Integer() = {0, 94, 1, 2, 3, 4, 5, 6, 10, 11, 7, 8, 60}
+        Dim comboPosition As Integer = 0
+        For Each cableIndex As Integer In cableOrder
+            If (Not (_phase = 3 And cables(cableIndex).item("code") = "TWINPVC70/M/Cu")) Then
                 Dim shouldAdd As Boolean = True
-                If DC AndAlso Not cables(_ic).ContainsKey("table_DC") Then
+                If DC AndAlso Not cables(cableIndex).ContainsKey("table_DC") Then
                     shouldAdd = False
                 End If
 
                 If shouldAdd Then
-                    ComboBox5.Items.Add(cables(_ic).Item("element") & " - " & cables(_ic).Item("description" & lang))
-                    MTCableCodes.Add(_contor, cables(_ic).item("code"))
-                    MTCableCodesIndexes.Add(cables(_ic).item("code"), _contor)
-                    _contor += 1
+                    ComboBox5.Items.Add(cables(cableIndex).Item("element") & " - " & cables(cableIndex).Item("description" & lang))
+                    MTCableCodes.Add(comboPosition, cables(cableIndex).item("code"))
+                    MTCableCodesIndexes.Add(cables(cableIndex).item("code"), comboPosition)
+                    comboPosition += 1
                 End If
             End If
             ' Added for every entry, including the ones skipped above, so every code can be
             ' resolved to its table row.
             MTCableRealIndexes.Add(
-              cables(_ic).item("code"), _ic)
+              cables(cableIndex).item("code"), cableIndex)
         Next
         If ComboBox5.Items.Count > 0 Then
             ComboBox5.SelectedIndex = 0
