@@ -307,16 +307,16 @@ Public Class ConsumptionProfileTemplates
                 ' range is 0 to 24 for hours and 0 to 100 for the percentage boxes, which keep the
                 ' NumericUpDown defaults.
                 NumericUpDownHours.Value = TreeView1.SelectedNode.Tag.Attribute("Hours").Value
-                Dim ms As String() = TreeView1.SelectedNode.Tag.Attribute("Month").Value.ToString.Split(",")
-                Dim sw As String() = TreeView1.SelectedNode.Tag.Attribute("Week").Value.ToString.Split(",")
+                Dim monthValues As String() = TreeView1.SelectedNode.Tag.Attribute("Month").Value.ToString.Split(",")
+                Dim weekValues As String() = TreeView1.SelectedNode.Tag.Attribute("Week").Value.ToString.Split(",")
                 ' The loop runs over the stored count. Extra entries find no control and throw.
                 ' Missing ones leave the previous profile's values showing.
-                For i As Integer = 1 To sw.Length
-                    CType(GroupBoxWeeks.Controls.Find("NumericUpDownWeek" & i, False)(0), NumericUpDownNoScroll).Value = sw(i - 1)
+                For i As Integer = 1 To weekValues.Length
+                    CType(GroupBoxWeeks.Controls.Find("NumericUpDownWeek" & i, False)(0), NumericUpDownNoScroll).Value = weekValues(i - 1)
                 Next
 
-                For i As Integer = 1 To ms.Length
-                    CType(GroupBoxMonths.Controls.Find("NumericUpDownMonth" & i, False)(0), NumericUpDownNoScroll).Value = ms(i - 1)
+                For i As Integer = 1 To monthValues.Length
+                    CType(GroupBoxMonths.Controls.Find("NumericUpDownMonth" & i, False)(0), NumericUpDownNoScroll).Value = monthValues(i - 1)
                 Next
 
             End If
@@ -365,12 +365,12 @@ Public Class ConsumptionProfileTemplates
         If UnderTreeSelect = False Then
             If TreeView1.SelectedNode IsNot Nothing Then
                 If TreeView1.SelectedNode.Name = "T" Then
-                    Dim sw As String
+                    Dim weekValues As String
                     ' All seven values are rebuilt in control order, Week1 being Monday and Week7
                     ' Sunday.
-                    sw = NumericUpDownWeek1.Value & "," & NumericUpDownWeek2.Value & "," & NumericUpDownWeek3.Value & "," & NumericUpDownWeek4.Value & "," & NumericUpDownWeek5.Value & "," & NumericUpDownWeek6.Value & "," & NumericUpDownWeek7.Value
+                    weekValues = NumericUpDownWeek1.Value & "," & NumericUpDownWeek2.Value & "," & NumericUpDownWeek3.Value & "," & NumericUpDownWeek4.Value & "," & NumericUpDownWeek5.Value & "," & NumericUpDownWeek6.Value & "," & NumericUpDownWeek7.Value
 
-                    TreeView1.SelectedNode.Tag.Attribute("Week").Value = sw
+                    TreeView1.SelectedNode.Tag.Attribute("Week").Value = weekValues
                     SetSave()
                 End If
             End If
@@ -388,11 +388,11 @@ Public Class ConsumptionProfileTemplates
         If UnderTreeSelect = False Then
             If TreeView1.SelectedNode IsNot Nothing Then
                 If TreeView1.SelectedNode.Name = "T" Then
-                    Dim m As String
+                    Dim monthValues As String
                     ' Rebuilt from January to December in control order.
-                    m = NumericUpDownMonth1.Value & "," & NumericUpDownMonth2.Value & "," & NumericUpDownMonth3.Value & "," & NumericUpDownMonth4.Value & "," & NumericUpDownMonth5.Value & "," & NumericUpDownMonth6.Value & "," & NumericUpDownMonth7.Value & "," & NumericUpDownMonth8.Value & "," & NumericUpDownMonth9.Value & "," & NumericUpDownMonth10.Value & "," & NumericUpDownMonth11.Value & "," & NumericUpDownMonth12.Value
+                    monthValues = NumericUpDownMonth1.Value & "," & NumericUpDownMonth2.Value & "," & NumericUpDownMonth3.Value & "," & NumericUpDownMonth4.Value & "," & NumericUpDownMonth5.Value & "," & NumericUpDownMonth6.Value & "," & NumericUpDownMonth7.Value & "," & NumericUpDownMonth8.Value & "," & NumericUpDownMonth9.Value & "," & NumericUpDownMonth10.Value & "," & NumericUpDownMonth11.Value & "," & NumericUpDownMonth12.Value
 
-                    TreeView1.SelectedNode.Tag.Attribute("Month").Value = m
+                    TreeView1.SelectedNode.Tag.Attribute("Month").Value = monthValues
                     SetSave()
                 End If
             End If
