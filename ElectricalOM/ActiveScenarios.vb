@@ -73,29 +73,29 @@ Public Class ActiveScenarios
             Exit Sub
         End If
         ' The scenario goes into the project data at once. Its states are filled in afterwards.
-        Dim a As New ElectricalOMCommon.ActiveScenario
+        Dim scenario As New ElectricalOMCommon.ActiveScenario
         underCreation = True
-        a.Supply = Supply
-        a.Description = TextBoxDescripionNew.Text
-        ListBoxScenarios.Items.Add(Supply.Text & " ==> " & a.Description)
-        ElectricalOMCommon.Functions._ProjectData(main).ActiveScenarios.Add(a)
-        Scenarios.Add(a)
+        scenario.Supply = Supply
+        scenario.Description = TextBoxDescripionNew.Text
+        ListBoxScenarios.Items.Add(Supply.Text & " ==> " & scenario.Description)
+        ElectricalOMCommon.Functions._ProjectData(main).ActiveScenarios.Add(scenario)
+        Scenarios.Add(scenario)
         ' DBs is already flattened by AddDb, so nested boards are included without recursing here.
         For Each db As ElectricalOMCommon.db In DBs
-            If a.ElementsActiveState.ContainsKey(db.Name) Then
-                a.ElementsActiveState.Item(db.Name) = db.IsActiveSaved
+            If scenario.ElementsActiveState.ContainsKey(db.Name) Then
+                scenario.ElementsActiveState.Item(db.Name) = db.IsActiveSaved
             Else
-                a.ElementsActiveState.Add(db.Name, db.IsActiveSaved)
+                scenario.ElementsActiveState.Add(db.Name, db.IsActiveSaved)
             End If
             For Each el As ElectricalOMCommon.element In db.Nodes
                 If el.TreeNodeType = Tree.TreeNode.EnumTreeNodeType.TypeFC Then
                     With el
                         ' Circuits that are spare or PFC are skipped here, as in the final circuit grid.
                         If Not (.TypeElement.IsPFC Or .TypeElement.IsSpare) Then
-                            If a.ElementsActiveState.ContainsKey(.Name) Then
-                                a.ElementsActiveState.Item(.Name) = .IsActiveSaved
+                            If scenario.ElementsActiveState.ContainsKey(.Name) Then
+                                scenario.ElementsActiveState.Item(.Name) = .IsActiveSaved
                             Else
-                                a.ElementsActiveState.Add(.Name, .IsActiveSaved)
+                                scenario.ElementsActiveState.Add(.Name, .IsActiveSaved)
                             End If
                         End If
                     End With
@@ -105,14 +105,14 @@ Public Class ActiveScenarios
         Next
         underCreation = False
         ' Selecting the new entry after underCreation is cleared loads it into the details panel.
-        ListBoxScenarios.SelectedIndex = Scenarios.IndexOf(a)
+        ListBoxScenarios.SelectedIndex = Scenarios.IndexOf(scenario)
     End Sub
     Private Sub DataGridViewDBs_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridViewDBs.SelectionChanged
         If underLoad Then Exit Sub
         ' The scenario list and the list box share indices.
         If underLoad Or ListBoxScenarios.SelectedIndex < 0 Then Exit Sub
-        Dim a As ElectricalOMCommon.ActiveScenario = Scenarios.Item(ListBoxScenarios.SelectedIndex)
-        If a Is Nothing Then Exit Sub
+        Dim scenario As ElectricalOMCommon.ActiveScenario = Scenarios.Item(ListBoxScenarios.SelectedIndex)
+        If scenario Is Nothing Then Exit Sub
         If DataGridViewDBs.SelectedRows.Count > 0 Then
             ' The grid has one row per entry of DBs, so the row index is also the index into DBs.
             Dim index As Integer = DataGridViewDBs.Rows.IndexOf(DataGridViewDBs.SelectedRows.Item(0))
@@ -126,10 +126,10 @@ Public Class ActiveScenarios
                         ' from the scenario are added with their current saved state.
                         If Not (.TypeElement.IsPFC Or .TypeElement.IsSpare) Then
                             Dim activeS As Boolean = .IsActiveSaved
-                            If a.ElementsActiveState.ContainsKey(.Name) Then
-                                activeS = a.ElementsActiveState.Item(.Name)
+                            If scenario.ElementsActiveState.ContainsKey(.Name) Then
+                                activeS = scenario.ElementsActiveState.Item(.Name)
                             Else
-                                a.ElementsActiveState.Add(.Name, activeS)
+                                scenario.ElementsActiveState.Add(.Name, activeS)
                             End If
                             DataGridViewFCs.Rows.Add(.Name, .Description, activeS, Nothing)
                         End If
