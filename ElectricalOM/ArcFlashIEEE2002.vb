@@ -71,13 +71,13 @@ Public Class ArcFlashIEEE2002
             report.ExportToPdf(file)
         End Using
 
-        Dim a As New ReportViewerPdf
-        a._allowprint = True
-        a.reportFile = pdfFunctions.EncryptPDF(file, a._allowprint)
+        Dim viewer As New ReportViewerPdf
+        viewer._allowprint = True
+        viewer.reportFile = pdfFunctions.EncryptPDF(file, viewer._allowprint)
         ' The wait cursor is reset here because ShowDialog blocks until the viewer closes.
         Me.Cursor = Cursors.Default
-        a.ShowDialog(Me)
-        a.Dispose()
+        viewer.ShowDialog(Me)
+        viewer.Dispose()
     End Sub
     ''' <summary>
     ''' Copies every input from the controls into Arc, then refreshes all result boxes from it.
