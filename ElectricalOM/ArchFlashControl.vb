@@ -32,7 +32,7 @@ Public Class ArchFlashControl
         _main = main
         under_init = True
 
-        Dim se As ShortCircuitScenario = Nothing
+        Dim selectedScenario As ShortCircuitScenario = Nothing
 
         ' "N/A" is always index 0. The scenario handler treats index 0 as "use the computed
         ' parameters".
@@ -44,7 +44,7 @@ Public Class ArchFlashControl
                 If sc_scenario.Active Then
                     ComboSenarios.Items.Add(sc_scenario)
                     If a.IscScenarioKey IsNot Nothing AndAlso sc_scenario.Key = a.IscScenarioKey Then
-                        se = sc_scenario
+                        selectedScenario = sc_scenario
                     End If
                 End If
             Next
@@ -55,8 +55,8 @@ Public Class ArchFlashControl
 
         ' Scenario selection happens before Arc is assigned. The scenario handler returns early
         ' under under_init, so it never touches Arc here.
-        If a.IscScenarioKey IsNot Nothing AndAlso se IsNot Nothing Then
-            ComboSenarios.SelectedItem = se
+        If a.IscScenarioKey IsNot Nothing AndAlso selectedScenario IsNot Nothing Then
+            ComboSenarios.SelectedItem = selectedScenario
         ElseIf a.IscScenarioKey IsNot Nothing AndAlso a.IscScenarioKey = "Worst case" Then
             ' A stored "Worst case" key falls back to "N/A" when no active scenarios exist.
             If ComboSenarios.Items(ComboSenarios.Items.Count - 1) = "Worst case" Then
