@@ -118,7 +118,7 @@ Partial Public Class CablesScheduleDwg
         ' Index 0 and no selection (-1) can never become the default template.
         If ComboBox1.SelectedIndex < 1 Then Exit Sub 'Do not allow this
 
-        Dim D As String = CStr(ComboBox1.SelectedItem)
+        Dim templateName As String = CStr(ComboBox1.SelectedItem)
 
         Dim XDoc As New XDocument
         Dim FileName As String = ElectricalOMCommon.Directories.Dir.StoredDetailsDir.ToString & "schedules.xml"
@@ -127,7 +127,7 @@ Partial Public Class CablesScheduleDwg
             ' Every other entry is reset to False, so with unique names exactly one template ends
             ' up marked as default.
             For Each X In XDoc.Root.Elements
-                If X.Attribute("Name").Value = D Then
+                If X.Attribute("Name").Value = templateName Then
                     X.Attribute("Default").Value = CStr(True)
                 Else
                     X.Attribute("Default").Value = CStr(False)
@@ -135,7 +135,7 @@ Partial Public Class CablesScheduleDwg
             Next
         End If
         XDoc.Save(FileName)
-        MessageBox.Show("Default Template: " & D, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        MessageBox.Show("Default Template: " & templateName, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
     End Sub
 
@@ -157,8 +157,8 @@ Partial Public Class CablesScheduleDwg
         Dim FolderBrowserDialog1 As New FolderBrowserDialog
         If CableSchadulesCadExportSelectedDialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             If FolderBrowserDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Dim C As Integer = 0
-                Dim S As Integer = ComboBoxPanels.SelectedIndex
+                Dim savedCount As Integer = 0
+                Dim selectedPanelIndex As Integer = ComboBoxPanels.SelectedIndex
 
                 MiviTroBaseControl1.Visible = False
                 Me.Cursor = Cursors.WaitCursor
@@ -166,27 +166,27 @@ Partial Public Class CablesScheduleDwg
                     ' Each file is saved from ActiveDoc right after this selection change, so it
                     ' holds whatever drawing the change leaves there.
                     ComboBoxPanels.SelectedIndex = i
-                    Dim S1 As String = ComboBoxPanels.SelectedItem.ToString
-                    S1 = ElectricalOMCommon.Functions.GetExportFileDescription(S1)
+                    Dim panelName As String = ComboBoxPanels.SelectedItem.ToString
+                    panelName = ElectricalOMCommon.Functions.GetExportFileDescription(panelName)
 
-                    Dim FileName As String = FolderBrowserDialog1.SelectedPath & "\EOM_CableSchedule_" & S1 & ".dwg"
+                    Dim FileName As String = FolderBrowserDialog1.SelectedPath & "\EOM_CableSchedule_" & panelName & ".dwg"
 
                     ' Existing files are never overwritten. If EOM_CableSchedule_DB1.dwg exists,
                     ' the next tries are DB1(1).dwg, then DB1(2).dwg, and so on.
                     Dim intCount As Integer = 1
                     Do While System.IO.File.Exists(FileName)
-                        FileName = FolderBrowserDialog1.SelectedPath & "\EOM_CableSchedule_" & S1 & "(" & intCount & ").dwg"
+                        FileName = FolderBrowserDialog1.SelectedPath & "\EOM_CableSchedule_" & panelName & "(" & intCount & ").dwg"
                         intCount += 1
                     Loop
-                    ' C counts only successful saves, and it is the total reported to the user.
-                    If ActiveDoc.SaveAs(FileName) Then C += 1
+                    ' savedCount counts only successful saves, and it is the total reported to the user.
+                    If ActiveDoc.SaveAs(FileName) Then savedCount += 1
                 Next
                 ' The panel selected before the export is restored only if at least one file was
                 ' saved.
-                If C > 0 Then ComboBoxPanels.SelectedIndex = S
+                If savedCount > 0 Then ComboBoxPanels.SelectedIndex = selectedPanelIndex
                 Me.Cursor = Cursors.Default
                 MiviTroBaseControl1.Visible = True
-                MessageBox.Show("Total exports: " & C, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("Total exports: " & savedCount, "Message", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             End If
         End If
