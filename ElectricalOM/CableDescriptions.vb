@@ -175,13 +175,13 @@ Public Class CableDescriptions
     '!****************************************************************************
     Sub reloadList()
 
-        Dim cab As String = If(ComboBoxStandardFilter.SelectedItem, AllStandards)
+        Dim selectedStandard As String = If(ComboBoxStandardFilter.SelectedItem, AllStandards)
         ' Keeps CellValueChanged from writing back into the working copy while rows are rebuilt.
         _filling = True
         DataGridView1.SuspendLayout()
         DataGridView1.Rows.Clear()
         For Each i As Integer In _order
-            If cab <> AllStandards AndAlso cableStandard(i) <> cab Then Continue For
+            If selectedStandard <> AllStandards AndAlso cableStandard(i) <> selectedStandard Then Continue For
             If Not passesMaterial(i) Then Continue For
             ' Values follow the column order: key, Show, Std, Cable, default description, user
             ' description. Show is the inverse of _hidden.
@@ -356,8 +356,8 @@ Public Class CableDescriptions
 
         If DataGridView1.Rows.Count = 0 Then Return
         ' The Al/Cu label is shown even though busbars and other materials are listed regardless.
-        Dim cab As String = ComboBoxStandardFilter.SelectedItem & ", " & If(RadioButtonAl.Checked, "Al", "Cu")
-        If MessageBox.Show("Reset the " & CStr(DataGridView1.Rows.Count) & " cables shown (" & cab & ")?" & vbCrLf & vbCrLf & "They will be shown again and go back to the library order. Other cables and the user descriptions are kept." & vbCrLf & "The reset is saved when you press OK; Cancel keeps the current list.", "Reset shown cables", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.Yes Then Return
+        Dim filterText As String = ComboBoxStandardFilter.SelectedItem & ", " & If(RadioButtonAl.Checked, "Al", "Cu")
+        If MessageBox.Show("Reset the " & CStr(DataGridView1.Rows.Count) & " cables shown (" & filterText & ")?" & vbCrLf & vbCrLf & "They will be shown again and go back to the library order. Other cables and the user descriptions are kept." & vbCrLf & "The reset is saved when you press OK; Cancel keeps the current list.", "Reset shown cables", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.Yes Then Return
         DataGridView1.EndEdit()
         Dim shownKeys As New List(Of Integer)
         For Each row As DataGridViewRow In DataGridView1.Rows
