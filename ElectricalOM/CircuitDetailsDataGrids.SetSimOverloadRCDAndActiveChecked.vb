@@ -92,12 +92,12 @@ Partial Public Class CircuitDetailsDataGrids
                 _main.Cursor = Cursors.WaitCursor
 
                 Dim g As Guid = Guid.NewGuid
-                Dim ge As Guid = Guid.NewGuid
+                Dim layoutGuid As Guid = Guid.NewGuid
                 ' The tokens returned by DisableRedraw and DisableLayout must be handed back to
                 ' EnableLayout and EnableRedraw. They are released in the reverse order from the
                 ' one they were taken in.
                 g = _main.__schematics_control._ptr_root.DisableRedraw
-                ge = _main.__schematics_control._ptr_root.DisableLayout
+                layoutGuid = _main.__schematics_control._ptr_root.DisableLayout
 
                 ' All property sets between BeginUndo and EndUndo form a single undo step, so one
                 ' undo reverts the change across the whole selection.
@@ -144,7 +144,7 @@ Partial Public Class CircuitDetailsDataGrids
 
                 _main.BypasCircuitDetails = False
 
-                _main.__schematics_control._ptr_root.EnableLayout(ge)
+                _main.__schematics_control._ptr_root.EnableLayout(layoutGuid)
                 _main.__schematics_control._ptr_root.EnableRedraw(g, True)
 
                 ' The same elements that were edited are passed back, so their rows can be
@@ -302,9 +302,9 @@ Partial Public Class CircuitDetailsDataGrids
                 _main.Cursor = Cursors.WaitCursor
 
                 Dim g As Guid = Guid.NewGuid
-                Dim ge As Guid = Guid.NewGuid
+                Dim layoutGuid As Guid = Guid.NewGuid
                 g = _main.__schematics_control._ptr_root.DisableRedraw
-                ge = _main.__schematics_control._ptr_root.DisableLayout
+                layoutGuid = _main.__schematics_control._ptr_root.DisableLayout
 
                 Dim _unid As Integer = _main.BeginUndo("Circuit details edit", True, False)
 
@@ -384,7 +384,7 @@ Partial Public Class CircuitDetailsDataGrids
 
                 _main.BypasCircuitDetails = False
 
-                _main.__schematics_control._ptr_root.EnableLayout(ge)
+                _main.__schematics_control._ptr_root.EnableLayout(layoutGuid)
                 _main.__schematics_control._ptr_root.EnableRedraw(g, True)
 
                 SetSelections(SelectedElements, DataGridViewPD, False)
@@ -453,9 +453,9 @@ Partial Public Class CircuitDetailsDataGrids
                 _main.Cursor = Cursors.WaitCursor
 
                 Dim g As Guid = Guid.NewGuid
-                Dim ge As Guid = Guid.NewGuid
+                Dim layoutGuid As Guid = Guid.NewGuid
                 g = _main.__schematics_control._ptr_root.DisableRedraw
-                ge = _main.__schematics_control._ptr_root.DisableLayout
+                layoutGuid = _main.__schematics_control._ptr_root.DisableLayout
 
                 Dim _unid As Integer = _main.BeginUndo("Circuit details edit", True, False)
 
@@ -493,7 +493,7 @@ Partial Public Class CircuitDetailsDataGrids
 
                 _main.BypasCircuitDetails = False
 
-                _main.__schematics_control._ptr_root.EnableLayout(ge)
+                _main.__schematics_control._ptr_root.EnableLayout(layoutGuid)
                 _main.__schematics_control._ptr_root.EnableRedraw(g, True)
 
                 SetSelections(SelectedElements, DataGridViewLoad, False)
