@@ -130,7 +130,7 @@ Partial Public Class CircuitDetailsDataGrids
         Me._main.Cursor = Cursors.WaitCursor
         Dim redrawGuid As Guid = Me._main.__schematics_control._ptr_root.DisableRedraw()
         Dim layoutGuid As Guid = Me._main.__schematics_control._ptr_root.DisableLayout
-        Dim ind As Integer = Me._main.BeginUndo("Circuit details conductor edit", True, False)
+        Dim undoIndex As Integer = Me._main.BeginUndo("Circuit details conductor edit", True, False)
 
         For Each ele As element In elements
             PDimportFunctions.SetWaitFormText("Applying:" & ele.Description)
@@ -174,7 +174,7 @@ Partial Public Class CircuitDetailsDataGrids
         Next
 
         Me._main.__schematics_control._ptr_root.EnableLayout(layoutGuid)
-        Me._main.EndUndo(ind)
+        Me._main.EndUndo(undoIndex)
         Me._main.BypasCircuitDetails = True
         Me._main.updatecalcs(False)
         Me._main.is_save()
@@ -249,9 +249,9 @@ Partial Public Class CircuitDetailsDataGrids
             guid = Me._main.__schematics_control._ptr_root.DisableRedraw
             layoutExpandCancelToken = Me._main.__schematics_control._ptr_root.DisableLayout
 
-            ' All editor applications between BeginUndo and EndUndo form one undo step, and ind
+            ' All editor applications between BeginUndo and EndUndo form one undo step, and undoIndex
             ' must reach EndUndo.
-            Dim ind As Integer = _main.BeginUndo("Circuit details conductor edit", True, False)
+            Dim undoIndex As Integer = _main.BeginUndo("Circuit details conductor edit", True, False)
 
             Dim layoutList As New List(Of LayoutOM)
 
@@ -350,7 +350,7 @@ Partial Public Class CircuitDetailsDataGrids
             Next
 
             Me._main.__schematics_control._ptr_root.EnableLayout(layoutExpandCancelToken)
-            Me._main.EndUndo(ind)
+            Me._main.EndUndo(undoIndex)
 
             Me._main.BypasCircuitDetails = True
             Me._main.updatecalcs(False)
@@ -431,7 +431,7 @@ Partial Public Class CircuitDetailsDataGrids
                 guid = Me._main.__schematics_control._ptr_root.DisableRedraw
                 layoutExpandCancelToken = Me._main.__schematics_control._ptr_root.DisableLayout
 
-                Dim ind As Integer = _main.BeginUndo("Circuit details installation methods edit", True, False)
+                Dim undoIndex As Integer = _main.BeginUndo("Circuit details installation methods edit", True, False)
 
                 Dim applyErrorList As String = ""
 
@@ -597,7 +597,7 @@ Partial Public Class CircuitDetailsDataGrids
 
 
                 Me._main.__schematics_control._ptr_root.EnableLayout(layoutExpandCancelToken)
-                Me._main.EndUndo(ind)
+                Me._main.EndUndo(undoIndex)
 
                 Me._main.BypasCircuitDetails = True
                 Me._main.updatecalcs(False)
