@@ -633,12 +633,12 @@ Public Class ContainmentMan
                 End If
             ElseIf TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSection Then
                 Dim cs As ContainmentSystem = Me.TreeView1.SelectedNode.Parent.Tag
-                Dim se As ContainmentSection = Me.TreeView1.SelectedNode.Tag
-                Dim i As Integer = cs.Sections.IndexOf(se)
+                Dim section As ContainmentSection = Me.TreeView1.SelectedNode.Tag
+                Dim i As Integer = cs.Sections.IndexOf(section)
                 If i > 0 Then
                     cs.Sections.RemoveAt(i)
-                    cs.Sections.Insert(i - 1, se)
-                    RebuildTree(se.ID)
+                    cs.Sections.Insert(i - 1, section)
+                    RebuildTree(section.ID)
                 End If
             ElseIf TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSystem Then
                 Dim cs As ContainmentSystem = Me.TreeView1.SelectedNode.Tag
@@ -666,12 +666,12 @@ Public Class ContainmentMan
                 End If
             ElseIf TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSection Then
                 Dim cs As ContainmentSystem = Me.TreeView1.SelectedNode.Parent.Tag
-                Dim se As ContainmentSection = Me.TreeView1.SelectedNode.Tag
-                Dim i As Integer = cs.Sections.IndexOf(se)
+                Dim section As ContainmentSection = Me.TreeView1.SelectedNode.Tag
+                Dim i As Integer = cs.Sections.IndexOf(section)
                 If i < cs.Sections.Count - 1 Then
                     cs.Sections.RemoveAt(i)
-                    cs.Sections.Insert(i + 1, se)
-                    RebuildTree(se.ID)
+                    cs.Sections.Insert(i + 1, section)
+                    RebuildTree(section.ID)
                 End If
             ElseIf TypeOf Me.TreeView1.SelectedNode.Tag Is ContainmentSystem Then
                 Dim cs As ContainmentSystem = Me.TreeView1.SelectedNode.Tag
