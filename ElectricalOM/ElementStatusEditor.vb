@@ -251,9 +251,9 @@ Partial Public Class ElementStatusEditor
         If orphan.Count > 0 Then                               'they become "undefined"
             ' All orphaned elements revert to undefined within one undo step, before the project
             ' takes the new list.
-            Dim sid As Integer = _main.BeginUndo("Element statuses deleted", False, False)
+            Dim undoIndex As Integer = _main.BeginUndo("Element statuses deleted", False, False)
             For Each n As TreeNode In orphan : n.Status = 0 : Next
-            _main.EndUndo(sid)
+            _main.EndUndo(undoIndex)
         End If
         _main.ProjectData.ElementStatuses = _list
         DialogResult = DialogResult.OK
