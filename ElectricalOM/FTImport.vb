@@ -343,10 +343,10 @@ Public Class FTImport
                                         sup._ITSystem = True
                                     End If
 
-                                    Dim t2 As String = Nothing
+                                    Dim fieldText As String = Nothing
                                     Dim r As Double
-                                    FTimportFunctions.SetStingXValue(t2, certDetails.Element("FaultCurrent"))
-                                    If Double.TryParse(t2, r) Then
+                                    FTimportFunctions.SetStingXValue(fieldText, certDetails.Element("FaultCurrent"))
+                                    If Double.TryParse(fieldText, r) Then
                                         sup.imax1 = r
                                         sup.pf1 = 1
                                         ' FaultCurrent is scaled by 1000 before 230 V is divided
@@ -360,10 +360,10 @@ Public Class FTImport
                                         sup.Rpn_circuit = sup.Re_circuit
                                         sup.Xpn_circuit = sup.Xe_circuit
                                     End If
-                                    t2 = Nothing
-                                    FTimportFunctions.SetStingXValue(t2,
+                                    fieldText = Nothing
+                                    FTimportFunctions.SetStingXValue(fieldText,
                                                                      certDetails.Element("ExtEarthLoopImp_Measured"))
-                                    If Double.TryParse(t2, r) Then
+                                    If Double.TryParse(fieldText, r) Then
                                         ' Here the measured external loop impedance is the
                                         ' divisor. For example, 0.35 gives imax2 = 230 / 0.35 /
                                         ' 1000 = 0.6571 after rounding.
@@ -372,9 +372,9 @@ Public Class FTImport
                                         sup.Re_earth = r
                                         sup.Xe_earth = 0
                                     End If
-                                    t2 = Nothing
-                                    FTimportFunctions.SetStingXValue(t2, certDetails.Element("EarthConductorCSA"))
-                                    If Double.TryParse(t2, r) Then
+                                    fieldText = Nothing
+                                    FTimportFunctions.SetStingXValue(fieldText, certDetails.Element("EarthConductorCSA"))
+                                    If Double.TryParse(fieldText, r) Then
                                         sup.BondingConductor_CSA = r
                                     End If
 
@@ -414,10 +414,10 @@ Public Class FTImport
                                     End If
 
                                     Try
-                                        t2 = Nothing
-                                        FTimportFunctions.SetStingXValue(t2, certDetails.Element("MaxDemand"))
-                                        If t2 Is Nothing Then FTimportFunctions.SetStingXValue(t2, certDetails.Element("MaximumDemand"))
-                                        If t2 IsNot Nothing AndAlso t2.Length > 0 AndAlso IsNumeric(t2) Then
+                                        fieldText = Nothing
+                                        FTimportFunctions.SetStingXValue(fieldText, certDetails.Element("MaxDemand"))
+                                        If fieldText Is Nothing Then FTimportFunctions.SetStingXValue(fieldText, certDetails.Element("MaximumDemand"))
+                                        If fieldText IsNot Nothing AndAlso fieldText.Length > 0 AndAlso IsNumeric(fieldText) Then
                                             ' MaxDemandUnits is compared case-sensitively with
                                             ' "false", unlike the earthing flags above. When it is
                                             ' "false", the value goes through the same 230 × value
@@ -425,9 +425,9 @@ Public Class FTImport
                                             ' is used as-is. Any exception leaves the rating-based
                                             ' load in place.
                                             If certDetails.Element("MaxDemandUnits") IsNot Nothing AndAlso certDetails.Element("MaxDemandUnits").Value = "false" Then
-                                                selectedBoard.PreDefineLoad_L1 = Math.Round(230 * CDbl(t2) / 1000, 2)
+                                                selectedBoard.PreDefineLoad_L1 = Math.Round(230 * CDbl(fieldText) / 1000, 2)
                                             Else
-                                                selectedBoard.PreDefineLoad_L1 = CDbl(t2)
+                                                selectedBoard.PreDefineLoad_L1 = CDbl(fieldText)
                                             End If
                                             selectedBoard.PreDefineLoad_L2 = selectedBoard.PreDefineLoad_L1
                                             selectedBoard.PreDefineLoad_L3 = selectedBoard.PreDefineLoad_L1
@@ -436,41 +436,41 @@ Public Class FTImport
 
                                     End Try
 
-                                    t2 = Nothing
-                                    FTimportFunctions.SetStingXValue(t2, certDetails.Element("MainSwitchBSEN"))
+                                    fieldText = Nothing
+                                    FTimportFunctions.SetStingXValue(fieldText, certDetails.Element("MainSwitchBSEN"))
                                     ' Either main switch field containing "60947" turns the
                                     ' isolating switch on. Neither field ever turns it off.
-                                    If t2 IsNot Nothing AndAlso t2.Contains("60947") Then
+                                    If fieldText IsNot Nothing AndAlso fieldText.Contains("60947") Then
                                         selectedBoard._use_isolating_switch = True
                                     End If
 
-                                    t2 = Nothing
-                                    FTimportFunctions.SetStingXValue(t2, certDetails.Element("MainSwitchDevice"))
-                                    If t2 IsNot Nothing AndAlso t2.Contains("60947") Then
+                                    fieldText = Nothing
+                                    FTimportFunctions.SetStingXValue(fieldText, certDetails.Element("MainSwitchDevice"))
+                                    If fieldText IsNot Nothing AndAlso fieldText.Contains("60947") Then
                                         selectedBoard._use_isolating_switch = True
                                     End If
 
-                                    t2 = Nothing
-                                    FTimportFunctions.SetStingXValue(t2, certDetails.Element("MainSwitchCurrentRating"))
+                                    fieldText = Nothing
+                                    FTimportFunctions.SetStingXValue(fieldText, certDetails.Element("MainSwitchCurrentRating"))
                                     ' A rating is accepted only when it is numeric and greater
                                     ' than zero. Otherwise the board keeps its current value.
-                                    If t2 IsNot Nothing AndAlso t2.Length > 0 AndAlso IsNumeric(t2) AndAlso
-                                       CDbl(t2) > 0 Then
-                                        selectedBoard._isolating_switch_ampare = CDbl(t2)
+                                    If fieldText IsNot Nothing AndAlso fieldText.Length > 0 AndAlso IsNumeric(fieldText) AndAlso
+                                       CDbl(fieldText) > 0 Then
+                                        selectedBoard._isolating_switch_ampare = CDbl(fieldText)
                                     End If
 
                                     Try
-                                        t2 = Nothing
-                                        FTimportFunctions.SetStingXValue(t2, certDetails.Element("MainSwitchConductorCSA"))
-                                        If t2 IsNot Nothing AndAlso t2.Length > 0 Then
-                                            t2 = t2.ToLower
+                                        fieldText = Nothing
+                                        FTimportFunctions.SetStingXValue(fieldText, certDetails.Element("MainSwitchConductorCSA"))
+                                        If fieldText IsNot Nothing AndAlso fieldText.Length > 0 Then
+                                            fieldText = fieldText.ToLower
                                             ' The expected format is "count x size", for example
                                             ' "2 x 95mm", which gives ParallelCables 2 and s1 95.
                                             ' Parts after a second "x" are ignored. Text without
                                             ' "x" must be a plain number.
-                                            If t2.Contains("x") Then
-                                                Dim ParallelCables As String = t2.Split("x")(0).Replace(" ", "")
-                                                Dim s1 As String = t2.Split("x")(1).Replace(" ", "").Replace("mm", "")
+                                            If fieldText.Contains("x") Then
+                                                Dim ParallelCables As String = fieldText.Split("x")(0).Replace(" ", "")
+                                                Dim s1 As String = fieldText.Split("x")(1).Replace(" ", "").Replace("mm", "")
 
                                                 If ParallelCables.Length > 0 AndAlso IsNumeric(ParallelCables) Then
                                                     selectedBoard.ParallelCables = CInt(ParallelCables)
@@ -481,8 +481,8 @@ Public Class FTImport
                                                     selectedBoard.s1 = CDbl(s1)
                                                 End If
                                             Else
-                                                If IsNumeric(t2) Then
-                                                    selectedBoard.s1 = CDbl(t2)
+                                                If IsNumeric(fieldText) Then
+                                                    selectedBoard.s1 = CDbl(fieldText)
                                                 End If
                                             End If
                                             ' The install method is set only when a main switch
@@ -499,13 +499,13 @@ Public Class FTImport
                                             ' switch branch and uses the same "count x size"
                                             ' format. Because the whole block shares one Try, a
                                             ' failure partway keeps the fields already set.
-                                            t2 = Nothing
-                                            FTimportFunctions.SetStingXValue(t2, certDetails.Element("EarthConductorCSA"))
-                                            If t2 IsNot Nothing AndAlso t2.Length > 0 Then
-                                                t2 = t2.ToLower
-                                                If t2.Contains("x") Then
-                                                    Dim ParallelCables As String = t2.Split("x")(0).Replace(" ", "")
-                                                    Dim s2 As String = t2.Split("x")(1).Replace(" ", "").Replace("mm", "")
+                                            fieldText = Nothing
+                                            FTimportFunctions.SetStingXValue(fieldText, certDetails.Element("EarthConductorCSA"))
+                                            If fieldText IsNot Nothing AndAlso fieldText.Length > 0 Then
+                                                fieldText = fieldText.ToLower
+                                                If fieldText.Contains("x") Then
+                                                    Dim ParallelCables As String = fieldText.Split("x")(0).Replace(" ", "")
+                                                    Dim s2 As String = fieldText.Split("x")(1).Replace(" ", "").Replace("mm", "")
 
                                                     If ParallelCables.Length > 0 AndAlso IsNumeric(ParallelCables) Then
                                                         selectedBoard.ParallelCPC = CInt(ParallelCables)
@@ -516,8 +516,8 @@ Public Class FTImport
                                                         selectedBoard.s2 = CDbl(s2)
                                                     End If
                                                 Else
-                                                    If IsNumeric(t2) Then
-                                                        selectedBoard.s2 = CDbl(t2)
+                                                    If IsNumeric(fieldText) Then
+                                                        selectedBoard.s2 = CDbl(fieldText)
                                                     End If
                                                 End If
                                             End If
