@@ -79,15 +79,15 @@ Public Class FTImport
         ' The board is copied recursively into the project tree under to_node. Every inserted node
         ' is added to nodes so the caller can run layout on each one afterwards.
         Dim newBoard As Tree.TreeNode = _main.copy_db(copy, False, False, False, True, Nothing, False, Nothing, Nothing, Nothing, 0)
-        Dim dis As Object = Nothing
-        Dim _g As PelmeRa.Primitives.LayoutOM = Nothing
+        Dim regrowToken As Object = Nothing
+        Dim targetLayout As PelmeRa.Primitives.LayoutOM = Nothing
 
-        ' Regrow is disabled only when the target is a board drawn by a LayoutOM. dis stays
+        ' Regrow is disabled only when the target is a board drawn by a LayoutOM. regrowToken stays
         ' Nothing otherwise, and the re-enable step at the end depends on that.
         If TypeOf to_node Is db AndAlso to_node.ExtendedTag IsNot Nothing AndAlso TypeOf to_node.ExtendedTag Is PelmeRa.Primitives.LayoutOM Then
             Dim root As Tree.TreeNode = to_node
-            dis = CType(root.ExtendedTag, PelmeRa.Primitives.ExposedLayoutOM).DisableRegrow()
-            _g = root.ExtendedTag
+            regrowToken = CType(root.ExtendedTag, PelmeRa.Primitives.ExposedLayoutOM).DisableRegrow()
+            targetLayout = root.ExtendedTag
         End If
 
         ' Any visible wait form is closed first so that only one is shown at a time. Each
@@ -141,14 +141,14 @@ Public Class FTImport
 
         ' Regrow is re-enabled with the token from DisableRegrow before Regrow runs. Connections
         ' are then reset for every circuit of the target, by its index in the group.
-        If dis IsNot Nothing Then
+        If regrowToken IsNot Nothing Then
             Dim db As db = to_node
-            CType(_g, PelmeRa.Primitives.ExposedLayoutOM).EnableRegrow(dis)
-            _g.Regrow()
+            CType(targetLayout, PelmeRa.Primitives.ExposedLayoutOM).EnableRegrow(regrowToken)
+            targetLayout.Regrow()
             For Each circ As element In db.Nodes
                 Dim c As PelmeRa.Primitives.CircuitOM = circ.ExtendedTag
                 Dim idx As Integer = CType(db.ExtendedTag, PelmeRa.Primitives.ExposedGroupOM)._index_of(c)
-                _g._reset_connections_from_index(idx)
+                targetLayout._reset_connections_from_index(idx)
             Next
         End If
 
