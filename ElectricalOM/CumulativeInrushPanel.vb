@@ -193,20 +193,20 @@ Public Class CumulativeInrushPanel
 
     Private Function tickedKinds() As db.EnumInrushKinds
         ' The kinds start empty, so with no box ticked the check counts no kind.
-        Dim sk As db.EnumInrushKinds = db.EnumInrushKinds.None
+        Dim ticked As db.EnumInrushKinds = db.EnumInrushKinds.None
         If CheckBoxTransformers.Checked Then
-            sk = sk Or db.EnumInrushKinds.Transformers
+            ticked = ticked Or db.EnumInrushKinds.Transformers
         End If
         If CheckBoxMotors.Checked Then
-            sk = sk Or db.EnumInrushKinds.Motors
+            ticked = ticked Or db.EnumInrushKinds.Motors
         End If
         If CheckBoxLighting.Checked Then
-            sk = sk Or db.EnumInrushKinds.Lighting
+            ticked = ticked Or db.EnumInrushKinds.Lighting
         End If
         If CheckBoxOtherLoads.Checked Then
-            sk = sk Or db.EnumInrushKinds.OtherLoads
+            ticked = ticked Or db.EnumInrushKinds.OtherLoads
         End If
-        Return sk
+        Return ticked
     End Function
 
     Friend Shared Function kindText(p As InrushContribution) As String
