@@ -135,14 +135,14 @@ Public Class InrushStepsForm
         SetCulture(True)
         If Root IsNot Nothing Then
             Dim en = lang = "_en"
-            Dim rn = Root.Text.Trim
-            Dim rstp = If(RootStep > 0, If(en, ", step ", ", βήμα ") & RootStep, "")
-            Text &= " - " & rn & rstp
-            labelInfo.Text = If(en, "The circuits of " & rn & "'s cumulative inrush" & rstp &
+            Dim rootName = Root.Text.Trim
+            Dim stepSuffix = If(RootStep > 0, If(en, ", step ", ", βήμα ") & RootStep, "")
+            Text &= " - " & rootName & stepSuffix
+            labelInfo.Text = If(en, "The circuits of " & rootName & "'s cumulative inrush" & stepSuffix &
                 ", and those it leaves out (greyed, with the reason). " &
                 "The circuits of each step start together, once the earlier steps' inrush is over " &
                 "(they run); the later steps are off.",
-                "Τα κυκλώματα του αθροιστικού ρεύματος εκκίνησης του " & rn & rstp &
+                "Τα κυκλώματα του αθροιστικού ρεύματος εκκίνησης του " & rootName & stepSuffix &
                 " και όσα δεν μετρά (με γκρι, με την αιτία). " &
                 "Τα κυκλώματα κάθε βήματος ξεκινούν μαζί, όταν τελειώσει η εκκίνηση των προηγούμενων " &
                 "(σε λειτουργία)· τα επόμενα είναι εκτός.")
