@@ -255,10 +255,10 @@ Public Class DiscriminationStudyControl
             ' Only blocks whose name is not yet in the viewer document are cloned, so repeated
             ' Init calls do not duplicate blocks. In report mode the copy runs once, until
             ' FromReport is set again.
-            For Each bb As MiviTro.Professional.vdPrimaries.vdBlock In _main._schematics_control.ActiveDoc.Blocks
-                If PdViewer1.CurveViewer1.ActiveDoc.Blocks.FindName(bb.Name) Is Nothing Then
-                    Dim bc As MiviTro.Professional.vdPrimaries.vdBlock = bb.Clone(PdViewer1.CurveViewer1.ActiveDoc)
-                    PdViewer1.CurveViewer1.ActiveDoc.Blocks.Add(bc)
+            For Each block As MiviTro.Professional.vdPrimaries.vdBlock In _main._schematics_control.ActiveDoc.Blocks
+                If PdViewer1.CurveViewer1.ActiveDoc.Blocks.FindName(block.Name) Is Nothing Then
+                    Dim blockCopy As MiviTro.Professional.vdPrimaries.vdBlock = block.Clone(PdViewer1.CurveViewer1.ActiveDoc)
+                    PdViewer1.CurveViewer1.ActiveDoc.Blocks.Add(blockCopy)
                 End If
             Next
         End If
