@@ -138,21 +138,21 @@ Partial Public Class EAC_Forms
                 If _main.ProjectData.EAC_EICR_Observations Is Nothing Then
                     _main.ProjectData.EAC_EICR_Observations = New List(Of EMSObservations)
                     For i = 1 To 22
-                        Dim O As New EMSObservations
-                        O.Code = ""
-                        O.Comment = ""
-                        _main.ProjectData.EAC_EICR_Observations.Add(O)
+                        Dim observation As New EMSObservations
+                        observation.Code = ""
+                        observation.Comment = ""
+                        _main.ProjectData.EAC_EICR_Observations.Add(observation)
                     Next
                 End If
                 DataGridViewObservations.Rows.Clear()
 
-                Dim l As Integer = 1
+                Dim rowNumber As Integer = 1
                 For Each item As EMSObservations In _main.ProjectData.EAC_EICR_Observations
                     ' Column 0 holds the observation object itself and column 1 a 1-based row
                     ' number. For example, the third entry becomes {item, 3, item.Comment,
                     ' item.Code}.
-                    DataGridViewObservations.Rows.Add({item, l, item.Comment, item.Code})
-                    l = l + 1
+                    DataGridViewObservations.Rows.Add({item, rowNumber, item.Comment, item.Code})
+                    rowNumber = rowNumber + 1
                 Next
                 TextBoxEICR_Skopos.Text = _main.ProjectData.EAC_EICR_B_Skopos
                 TextBoxEICR_D1.Text = _main.ProjectData.EAC_EICR_D1
