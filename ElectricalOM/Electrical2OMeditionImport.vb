@@ -1665,7 +1665,7 @@ Module Electrical2OMeditionImport
                     Dim _redraw_guid_supplies As Guid = Guid.NewGuid()
                     ' Redraw stays off until FinalizeE2OMImport enables it with this guid.
                     _redraw_guid_supplies = new_main.__schematics_control._ptr_root.DisableRedraw()
-                    Dim flag_create As Boolean = False
+                    Dim createFromScratch As Boolean = False
 
 
                     Dim All_supplies As New List(Of supply)
@@ -1703,7 +1703,7 @@ Module Electrical2OMeditionImport
                                 ' values through _mirror. supply_node is then rebound to the
                                 ' created node, so the children below attach to it and not to the
                                 ' node read from the file.
-                                If flag_create Then
+                                If createFromScratch Then
                                     new_main.__schematics_control._ptr_root.DisableRedraw()
                                     new_main.Cursor = Cursors.WaitCursor
 
@@ -1736,7 +1736,7 @@ Module Electrical2OMeditionImport
                                 End If
 
                                 new_main.TreeView1.EndUpdate()
-                                flag_create = True
+                                createFromScratch = True
 
                             End If
 
