@@ -95,18 +95,18 @@ Public Class CircuitsDetailsEditor
     Friend Sub ExportToExcel()
         ' The detail tab index comes from the visible phase tab and is reused for all three grids,
         ' so they must share the same detail tab layout.
-        Dim RC As Integer = DirectCast(TabControlPhases.SelectedTab.Controls(0), CircuitDetailsDataGrids).TabControlDetails.SelectedIndex
+        Dim detailTabIndex As Integer = DirectCast(TabControlPhases.SelectedTab.Controls(0), CircuitDetailsDataGrids).TabControlDetails.SelectedIndex
         Dim action() As Object = Nothing
         If _IsArcFlash Then
             ' Export complete dataGridviews NOT filtered!
-            Functions.ExportDatagridToExcel(_tpn.DataGridViewArcFlash, Nothing, New List(Of Integer)({0}), "3Ph " & _tpn.TabControlDetails.TabPages(RC).Text, False, action)
-            Functions.ExportDatagridToExcel(_spn.DataGridViewArcFlash, Nothing, New List(Of Integer)({0}), "1Ph " & _spn.TabControlDetails.TabPages(RC).Text, False, action)
-            Functions.ExportDatagridToExcel(_dc.DataGridViewArcFlash, Nothing, New List(Of Integer)({0}), "DC " & _tpn.TabControlDetails.TabPages(RC).Text, True, action)
+            Functions.ExportDatagridToExcel(_tpn.DataGridViewArcFlash, Nothing, New List(Of Integer)({0}), "3Ph " & _tpn.TabControlDetails.TabPages(detailTabIndex).Text, False, action)
+            Functions.ExportDatagridToExcel(_spn.DataGridViewArcFlash, Nothing, New List(Of Integer)({0}), "1Ph " & _spn.TabControlDetails.TabPages(detailTabIndex).Text, False, action)
+            Functions.ExportDatagridToExcel(_dc.DataGridViewArcFlash, Nothing, New List(Of Integer)({0}), "DC " & _tpn.TabControlDetails.TabPages(detailTabIndex).Text, True, action)
         Else
             ' Export the filtered one.
-            Functions.ExportDatagridToExcel(_tpn.TabControlDetails.TabPages(RC).Controls(0), Nothing, ExportExcludedColumns(_tpn.TabControlDetails.TabPages(RC).Controls(0)), "3Ph " & _tpn.TabControlDetails.TabPages(RC).Text, False, action)
-            Functions.ExportDatagridToExcel(_spn.TabControlDetails.TabPages(RC).Controls(0), Nothing, ExportExcludedColumns(_spn.TabControlDetails.TabPages(RC).Controls(0)), "1Ph " & _spn.TabControlDetails.TabPages(RC).Text, False, action)
-            Functions.ExportDatagridToExcel(_dc.TabControlDetails.TabPages(RC).Controls(0), Nothing, ExportExcludedColumns(_dc.TabControlDetails.TabPages(RC).Controls(0)), "DC " & _tpn.TabControlDetails.TabPages(RC).Text, True, action)
+            Functions.ExportDatagridToExcel(_tpn.TabControlDetails.TabPages(detailTabIndex).Controls(0), Nothing, ExportExcludedColumns(_tpn.TabControlDetails.TabPages(detailTabIndex).Controls(0)), "3Ph " & _tpn.TabControlDetails.TabPages(detailTabIndex).Text, False, action)
+            Functions.ExportDatagridToExcel(_spn.TabControlDetails.TabPages(detailTabIndex).Controls(0), Nothing, ExportExcludedColumns(_spn.TabControlDetails.TabPages(detailTabIndex).Controls(0)), "1Ph " & _spn.TabControlDetails.TabPages(detailTabIndex).Text, False, action)
+            Functions.ExportDatagridToExcel(_dc.TabControlDetails.TabPages(detailTabIndex).Controls(0), Nothing, ExportExcludedColumns(_dc.TabControlDetails.TabPages(detailTabIndex).Controls(0)), "DC " & _tpn.TabControlDetails.TabPages(detailTabIndex).Text, True, action)
         End If
     End Sub
 
