@@ -31,19 +31,19 @@ Public Class CableRoutingEditor
     ''' to Section, S1, Length, Multiplier, Description and Prefix.
     ''' </summary>
     Public Function getRoutes() As List(Of CableRoute)
-        Dim Rt As New List(Of CableRoute)
+        Dim gridRoutes As New List(Of CableRoute)
         For Each row As DataGridViewRow In CableRoutingControl1.dg.Rows
             If row IsNot Nothing AndAlso row.Index >= 0 Then
                 Dim s1 As Double = 0
                 ' Text that does not parse becomes 0.
                 Double.TryParse(row.Cells(1).Value.ToString, s1)
-                Dim L As Double = 0
-                Double.TryParse(row.Cells(2).Value.ToString, L)
-                Dim M As Double = 0
-                Double.TryParse(row.Cells(3).Value.ToString, M)
-                Rt.Add(New CableRoute With {.Section = row.Cells(0).Value, .S1 = s1, .Length = L, .Multiplier = M, .Description = row.Cells(4).Value, .Prefix = row.Cells(5).Value})
+                Dim routeLength As Double = 0
+                Double.TryParse(row.Cells(2).Value.ToString, routeLength)
+                Dim multiplier As Double = 0
+                Double.TryParse(row.Cells(3).Value.ToString, multiplier)
+                gridRoutes.Add(New CableRoute With {.Section = row.Cells(0).Value, .S1 = s1, .Length = routeLength, .Multiplier = multiplier, .Description = row.Cells(4).Value, .Prefix = row.Cells(5).Value})
             End If
         Next
-        Return Rt
+        Return gridRoutes
     End Function
 End Class
