@@ -40,9 +40,9 @@ Public Class ColorGroupsEditor
     ''' A new group starts as "Description" in red.
     ''' </summary>
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonAdd.Click
-        Dim gc As New ColorGroup("Description", System.Drawing.Color.Red)
-        _main.ProjectData.ColorGroups.Add(gc)
-        AddColorGroup(gc)
+        Dim newGroup As New ColorGroup("Description", System.Drawing.Color.Red)
+        _main.ProjectData.ColorGroups.Add(newGroup)
+        AddColorGroup(newGroup)
     End Sub
 
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonDelete.Click
@@ -121,40 +121,40 @@ Public Class ColorGroupsEditor
             _main.TreeView1._RaiseNeedsBeginUndo("Color groups set color", False, transactionid)
 
             Dim i As Integer = DataGridView1.SelectedRows(0).Index
-            Dim gc As ColorGroup = _main.ProjectData.ColorGroups(i)
+            Dim selectedGroup As ColorGroup = _main.ProjectData.ColorGroups(i)
             If _main._schematics_control.SymbolPropertyShape IsNot Nothing Then
-                _main._schematics_control.SymbolPropertyShape._set_color(gc.GroupColor, False)
+                _main._schematics_control.SymbolPropertyShape._set_color(selectedGroup.GroupColor, False)
             Else
                 If Not _main._schematics_control.HasMultiSelections() Then
                     If _main.TreeView1.SelectedNode IsNot Nothing Then
                         If TypeOf _main.TreeView1.SelectedNode Is element Then
                             With CType(_main.TreeView1.SelectedNode, element)
                                 If sender Is ToolStripButtonOnlySymbol Then
-                                    .ColorGroupOnlySymbol = gc
+                                    .ColorGroupOnlySymbol = selectedGroup
                                 ElseIf sender Is ToolStripButtonColorSkipFeederSide Then
-                                    .ColorGroupSkipFeeder = gc
+                                    .ColorGroupSkipFeeder = selectedGroup
                                 Else
-                                    .ColorGroup = gc
+                                    .ColorGroup = selectedGroup
                                 End If
                             End With
                         ElseIf TypeOf _main.TreeView1.SelectedNode Is supply Then
                             ' A supply gets the colour value directly, not a reference to the
                             ' group.
-                            _main.TreeView1.SelectedNode.Tag.Internal._set_color(gc.GroupColor)
+                            _main.TreeView1.SelectedNode.Tag.Internal._set_color(selectedGroup.GroupColor)
                         End If
                     End If
                 Else
                     For Each sh As BaseShape In _main._schematics_control._multi_selections
-                        Dim ocd As CircuitOM = sh.ref
+                        Dim circuit As CircuitOM = sh.ref
                         ' Selected shapes whose tree node is not an element are skipped.
-                        If TypeOf ocd.TreeNode Is element Then
-                            With CType(ocd.TreeNode, element)
+                        If TypeOf circuit.TreeNode Is element Then
+                            With CType(circuit.TreeNode, element)
                                 If sender Is ToolStripButtonOnlySymbol Then
-                                    .ColorGroupOnlySymbol = gc
+                                    .ColorGroupOnlySymbol = selectedGroup
                                 ElseIf sender Is ToolStripButtonColorSkipFeederSide Then
-                                    .ColorGroupSkipFeeder = gc
+                                    .ColorGroupSkipFeeder = selectedGroup
                                 Else
-                                    .ColorGroup = gc
+                                    .ColorGroup = selectedGroup
                                 End If
                             End With
                         End If
@@ -195,9 +195,9 @@ Public Class ColorGroupsEditor
                     End If
                 Else
                     For Each sh As BaseShape In _main._schematics_control._multi_selections
-                        Dim ocd As CircuitOM = sh.ref
-                        If TypeOf ocd.TreeNode Is element Then
-                            With CType(ocd.TreeNode, element)
+                        Dim circuit As CircuitOM = sh.ref
+                        If TypeOf circuit.TreeNode Is element Then
+                            With CType(circuit.TreeNode, element)
                                 If sender Is ToolStripButtonUnColorSkipFeeder Then
                                     .ColorGroupSkipFeeder = Nothing
                                 Else
