@@ -52,11 +52,11 @@ Partial Module CustomReportInitializer
                 End If
 
 
-                Dim C As Hashtable = CType(ElectricalOMCommon.Electrical2OMeditionFunctions.cables(element.cable), System.Collections.Hashtable)
+                Dim cableRow As Hashtable = CType(ElectricalOMCommon.Electrical2OMeditionFunctions.cables(element.cable), System.Collections.Hashtable)
                 Dim Cpc_PensOnRunCable As Boolean = False
 
 
-                If C.ContainsKey("cpc_default") AndAlso C("cpc_default") = True Then
+                If cableRow.ContainsKey("cpc_default") AndAlso cableRow("cpc_default") = True Then
                     Cpc_PensOnRunCable = True
                 End If
 
