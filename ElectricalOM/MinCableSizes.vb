@@ -96,13 +96,13 @@ Public Class MinCableSizes
 
     Private Sub ButtonExport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonExport.Click
         ' The English texts are used when lang is "_en".
-        Dim GreekVersion As Boolean = Electrical2OMeditionFunctions.lang = "_en"
+        Dim isEnglish As Boolean = Electrical2OMeditionFunctions.lang = "_en"
         Using dlg As New SaveFileDialog With {
             .Filter = FileFilter,
             .DefaultExt = "xml",
             .AddExtension = True,
             .FileName = "MinConductorSizes.xml",
-            .Title = If(GreekVersion, "Export minimum conductor sizes", "Εξαγωγή ελάχιστων διατομών αγωγών")}
+            .Title = If(isEnglish, "Export minimum conductor sizes", "Εξαγωγή ελάχιστων διατομών αγωγών")}
 
             If dlg.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Return
             Try
@@ -110,18 +110,18 @@ Public Class MinCableSizes
                 ToXml.Save(dlg.FileName)
             Catch ex As Exception
                 MessageBox.Show(Me,
-                            If(GreekVersion, "The file could not be written: ", "Το αρχείο δεν μπόρεσε να γραφτεί: ") & ex.Message,
-                            If(GreekVersion, "Export", "Εξαγωγή"),
+                            If(isEnglish, "The file could not be written: ", "Το αρχείο δεν μπόρεσε να γραφτεί: ") & ex.Message,
+                            If(isEnglish, "Export", "Εξαγωγή"),
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End Using
     End Sub
 
     Private Sub ButtonImport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonImport.Click
-        Dim GreekVersion As Boolean = Electrical2OMeditionFunctions.lang = "_en"
+        Dim isEnglish As Boolean = Electrical2OMeditionFunctions.lang = "_en"
         Using dlg As New OpenFileDialog With {
             .Filter = FileFilter,
-            .Title = If(GreekVersion, "Import minimum conductor sizes", "Εισαγωγή ελάχιστων διατομών αγωγών")}
+            .Title = If(isEnglish, "Import minimum conductor sizes", "Εισαγωγή ελάχιστων διατομών αγωγών")}
 
             If dlg.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Return
 
@@ -134,17 +134,17 @@ Public Class MinCableSizes
             End Try
             If Not IsSizesXml(imported) Then
                 MessageBox.Show(Me,
-                            If(GreekVersion, "The file is not a minimum conductor sizes file.", "Το αρχείο δεν είναι αρχείο ελάχιστων διατομών αγωγών."),
-                            If(GreekVersion, "Import", "Εισαγωγή"),
+                            If(isEnglish, "The file is not a minimum conductor sizes file.", "Το αρχείο δεν είναι αρχείο ελάχιστων διατομών αγωγών."),
+                            If(isEnglish, "Import", "Εισαγωγή"),
                             MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return
             End If
 
             ' The default button is No, so only an explicit Yes changes the grid.
             If MessageBox.Show(Me,
-                If(GreekVersion, "Replace the sizes shown with the ones of the file, for the circuit kinds it has?" & vbCrLf & "They are kept with OK.",
+                If(isEnglish, "Replace the sizes shown with the ones of the file, for the circuit kinds it has?" & vbCrLf & "They are kept with OK.",
                                 "Αντικατάσταση των διατομών με αυτές του αρχείου, για τα είδη κυκλωμάτων που περιέχει;" & vbCrLf & "Φυλάσσονται με το OK."),
-                If(GreekVersion, "Import", "Εισαγωγή"),
+                If(isEnglish, "Import", "Εισαγωγή"),
                 MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> System.Windows.Forms.DialogResult.Yes Then Return
 
             ' An element whose phase is not "3", or that has no phase, goes to the single-phase
@@ -183,9 +183,9 @@ Public Class MinCableSizes
     End Sub
 
     Private Sub setLang()
-        Dim GreekVersion As Boolean = Electrical2OMeditionFunctions.lang = "_en"
+        Dim isEnglish As Boolean = Electrical2OMeditionFunctions.lang = "_en"
 
-        If GreekVersion Then
+        If isEnglish Then
             Me.Text = "Minimum conductor sizes"
             DataGridView1.Columns(0).HeaderText = "Circuit type"
             DataGridView2.Columns(0).HeaderText = "Circuit type"
