@@ -496,6 +496,12 @@ Public Class CreateCertificate
                         Exit Sub
                     End If
                 End If
+                If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.MinorWorks_26 Then
+                    If est = EnumStandard.BS7671_2026 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.MinorWork Then
+                        TreeView1.SelectedNode = certificateNode
+                        Exit Sub
+                    End If
+                End If
                 If FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EICR_2024 OrElse FromCertificate.Category = ElectricalOMCommon.CertificateBase.EnumCertificateCategory.EIC_2024 Then
                     If est = EnumStandard.BS7671_2024 AndAlso ect = ElectricalOMCommon.CertificateBase.EnumCertificateType.ElectricalInstallation Then
                         TreeView1.SelectedNode = certificateNode

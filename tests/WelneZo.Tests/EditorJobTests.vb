@@ -252,6 +252,28 @@ Public Class EditorJobTests
         End Using
     End Sub
 
+    ''' <summary>The properties of a 2026 minor works certificate show its own form in the locked tree, and OK can be pressed.</summary>
+    <Fact>
+    Public Sub MinorWorks2026PropertiesShowItsFormInTheTree()
+        Using db As New TempDatabase
+            Dim uk As New UKForms With {._main = New TestMain}
+            uk.GridControl1.DataSource = New List(Of CertificateBase)
+            Dim c = UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2026, CertificateBase.EnumCertificateType.MinorWork, False)
+            Dim frm As New CertificateForm
+            frm.Init(UKForms.GetCertificateControl(c), c, uk)
+            Dim shown As String = Nothing
+            Dim canOK As Boolean
+            Answering(Of CreateCertificate)(Sub() CType(Member(frm, "ToolStripButtonProperties"), ToolStripItem).PerformClick(),
+                Sub(dialog)
+                    shown = CType(Member(dialog, "TextBoxType"), Control).Text
+                    canOK = CType(Member(dialog, "OK_Button"), Button).Enabled
+                    CType(Member(dialog, "Cancel_Button"), Button).PerformClick()
+                End Sub)
+            Assert.Equal("BS 7671:2018 + A4:2026 | Minor Electrical Installation Works", shown)
+            Assert.True(canOK)
+        End Using
+    End Sub
+
     ''' <summary>The supply panel writes its description back, as the extra supplies dialog saves it.</summary>
     <Fact>
     Public Sub SupplyPanelSavesItsDescription()
