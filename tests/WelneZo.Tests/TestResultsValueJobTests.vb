@@ -181,6 +181,26 @@ Public Class TestResultsValueJobTests
         End Using
     End Sub
 
+    ''' <summary>Paste and replace refuses a locked row, as cut and remove do: the row stays as it was.</summary>
+    <Fact>
+    Public Sub PasteAndReplaceKeepsALockedRow()
+        Using db As New TempDatabase, frm As New CertificateForm
+            Dim c = NewCertificate({"1|0.45|0.8", "2|0.2|0.6"})
+            Dim results = Open(c, frm)
+            Dim rows = c.getDBTests(0).DBRows
+            Dim locked = rows(1)
+            locked.IsLocked = True
+            View(results).FocusedRowHandle = 0
+            Click(results, "CopyToolStripMenuItem")
+            View(results).FocusedRowHandle = 1
+            Dim texts = Dialogs.Answering(Of Form)(Sub() Click(results, "ToolStripMenuItemPasteReplace"), Nothing)
+
+            Assert.Same(locked, rows(1))
+            Assert.Equal("0.6", rows(1).Zs)
+            Assert.Equal({"Message: The row is locked. Please unlock the row to allow editing..."}, texts.ToArray())
+        End Using
+    End Sub
+
     ''' <summary>Hide row leaves the row out of the printed schedule and greys it in the grid.</summary>
     <Fact>
     Public Sub HideRowLeavesTheRowOutOfTheSchedule()
