@@ -201,6 +201,23 @@ Public Class TestResultsValueJobTests
         End Using
     End Sub
 
+    ''' <summary>Clear test results of all rows clears the unlocked rows and leaves the locked ones as they were.</summary>
+    <Fact>
+    Public Sub ClearAllRowsKeepsTheLockedRowsResults()
+        Using db As New TempDatabase, frm As New CertificateForm
+            Dim c = NewCertificate({"1|0.45|0.8", "2|0.2|0.6"})
+            Dim results = Open(c, frm)
+            Dim rows = c.getDBTests(0).DBRows
+            rows(1).IsLocked = True
+            View(results).FocusedRowHandle = 0
+            Answering(Of Form)(Sub() Click(results, "AllRowsToolStripMenuItem"),
+                               Sub(f) f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick())
+
+            Assert.Equal({"", "0.6"}, rows.Select(Function(r) r.Zs).ToArray())
+            Assert.Equal({"", "0.2"}, rows.Select(Function(r) r.ALL_R1R2).ToArray())
+        End Using
+    End Sub
+
     ''' <summary>Hide row leaves the row out of the printed schedule and greys it in the grid.</summary>
     <Fact>
     Public Sub HideRowLeavesTheRowOutOfTheSchedule()
