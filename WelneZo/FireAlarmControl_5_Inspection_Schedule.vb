@@ -241,7 +241,7 @@ Public Class FireAlarmControl_5_Inspection_Schedule
         ' still leaves the reset in place; the question only decides whether old values carry
         ' over.
         DirectCast(_reference, ElectricalOMCommon.FireAlarm5_Inspection)._InspectionItems = New List(Of ElectricalOMCommon.InspectedItem)
-        newList = DirectCast(_reference, ElectricalOMCommon.FireAlarm5_Inspection)._InspectionItems
+        newList = DirectCast(_reference, ElectricalOMCommon.FireAlarm5_Inspection).InspectionItems
 
 
         Dim keepOutcome As DialogResult = MessageBox.Show("Keep outcome and exclude information?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Information)

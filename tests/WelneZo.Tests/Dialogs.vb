@@ -36,6 +36,25 @@ Friend Module Dialogs
         Return texts
     End Function
 
+    ''' <summary>Runs action; each message box it shows is answered OK or Yes, as a user confirms, and its text kept.</summary>
+    Function Confirming(action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim idle As EventHandler =
+            Sub(s, e)
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+                    texts.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                    f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK" OrElse b.Text = "Yes").PerformClick()
+                Next
+            End Sub
+        AddHandler Application.Idle, idle
+        Try
+            action()
+        Finally
+            RemoveHandler Application.Idle, idle
+        End Try
+        Return texts
+    End Function
+
     ''' <summary>A control or field of the program's that the program itself reaches.</summary>
     Function Member(owner As Object, name As String) As Object
         Const all As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic

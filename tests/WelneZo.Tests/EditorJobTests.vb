@@ -164,6 +164,25 @@ Public Class EditorJobTests
         End Using
     End Sub
 
+    ''' <summary>Reset on the fire alarm inspection schedule, confirmed and told to keep outcomes, gives the default items again with their outcomes.</summary>
+    <Fact>
+    Public Sub FireAlarmInspectionResetKeepsItsItemsAndOutcomes()
+        Dim c = CType(UKForms.NewCertificate(CreateCertificate.EnumStandard.BS5839_1_2017, CertificateBase.EnumCertificateCategory.FireAlarm_Inspection, False), FireAlarm5_Inspection)
+        Dim count = c.InspectionItems.Count
+        Dim item = c.InspectionItems.First(Function(x) Not x.IsCategoryItem AndAlso Not x.DescriptionEditable)
+        item.Outcome = "N/A"
+        Using f As New Form, schedule As New FireAlarmControl_5_Inspection_Schedule With {.Dock = DockStyle.Fill}
+            f.Controls.Add(schedule)
+            schedule.init(c.InspectionItems, c)
+            f.Show()
+            Confirming(Sub() CType(Member(schedule, "ButtonFix"), Button).PerformClick())
+            Dim view = CType(Member(schedule, "GridView1"), DevExpress.XtraGrid.Views.Grid.GridView)
+            Assert.Equal(count, view.RowCount)
+            Assert.Equal(count, c._InspectionItems.Count)
+            Assert.Equal("N/A", c._InspectionItems.First(Function(x) x.No = item.No AndAlso Not x.IsCategoryItem).Outcome)
+        End Using
+    End Sub
+
     Public Shared ReadOnly Property Certificates2026 As IEnumerable(Of Object())
         Get
             Return {New Object() {CInt(CertificateBase.EnumCertificateType.ElectricalInstallation)},
