@@ -262,7 +262,7 @@ Public Class EmergencyLightingControl_1_Compliance
             old = CType(Me._reference, EmergencyLighting1_Small)._InspectionItems
 
             CType(Me._reference, EmergencyLighting1_Small)._InspectionItems = New List(Of InspectedItem)
-            list = CType(Me._reference, EmergencyLighting1_Small)._InspectionItems
+            list = CType(Me._reference, EmergencyLighting1_Small).ComplianceItems
 
             If MessageBox.Show("Keep outcome and exclude information?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 If list IsNot Nothing AndAlso old IsNot Nothing Then

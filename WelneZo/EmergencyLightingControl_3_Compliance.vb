@@ -203,7 +203,7 @@ Public Class EmergencyLightingControl_3_Compliance
             ' inspection returns after an empty list is assigned.
             list = CType(_reference, EmergencyLighting3_Inspection)._InspectionItems
             CType(_reference, EmergencyLighting3_Inspection)._InspectionItems = New List(Of InspectedItem)()
-            confirm = CType(_reference, EmergencyLighting3_Inspection)._InspectionItems
+            confirm = CType(_reference, EmergencyLighting3_Inspection).ComplianceItems
             If MessageBox.Show("Keep outcome and exclude information?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                 If Not confirm Is Nothing AndAlso Not list Is Nothing Then
                     For Each item In list

@@ -234,15 +234,15 @@ Public Class EmergencyLightingControl_4_Comformity
             If _page = 2 Then
                 SourceItems = DirectCast(_reference, EmergencyLighting4_Large)._DesignInspectionItems
                 DirectCast(_reference, EmergencyLighting4_Large)._DesignInspectionItems = New List(Of InspectedItem)
-                DestItems = DirectCast(_reference, EmergencyLighting4_Large)._DesignInspectionItems
+                DestItems = DirectCast(_reference, EmergencyLighting4_Large).DesignComplianceItems
             ElseIf _page = 3 Then
                 SourceItems = DirectCast(_reference, EmergencyLighting4_Large)._InstallInspectionItems
                 DirectCast(_reference, EmergencyLighting4_Large)._InstallInspectionItems = New List(Of InspectedItem)
-                DestItems = DirectCast(_reference, EmergencyLighting4_Large)._InstallInspectionItems
+                DestItems = DirectCast(_reference, EmergencyLighting4_Large).InstallComplianceItems
             ElseIf _page = 4 Then
                 SourceItems = DirectCast(_reference, EmergencyLighting4_Large)._VerificationInspectionItems
                 DirectCast(_reference, EmergencyLighting4_Large)._VerificationInspectionItems = New List(Of InspectedItem)
-                DestItems = DirectCast(_reference, EmergencyLighting4_Large)._VerificationInspectionItems
+                DestItems = DirectCast(_reference, EmergencyLighting4_Large).VerificationComplianceItems
             End If
 
             If MessageBox.Show("Keep outcome and exclude information?", "Message", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
