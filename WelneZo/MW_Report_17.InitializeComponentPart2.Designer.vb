@@ -11,7 +11,7 @@ Partial Public Class MW_Report_17
         XrLabel142.Borders = CType((((DevExpress.XtraPrinting.BorderSide.Left Or DevExpress.XtraPrinting.BorderSide.Top) _
                     Or DevExpress.XtraPrinting.BorderSide.Right) _
                     Or DevExpress.XtraPrinting.BorderSide.Bottom), DevExpress.XtraPrinting.BorderSide)
-        XrLabel142.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "P3_RCD_Idn_time")})
+        XrLabel142.DataBindings.AddRange(New DevExpress.XtraReports.UI.XRBinding() {New DevExpress.XtraReports.UI.XRBinding("Text", Nothing, "P3_RCD_5Idn_time")})
         XrLabel142.Font = New System.Drawing.Font("Arial", 8.0!)
         XrLabel142.LocationFloat = New DevExpress.Utils.PointFloat(679.9999!, 104.0002!)
         XrLabel142.Name = "XrLabel142"

@@ -70,6 +70,24 @@ Public Class ReportJobTests
         Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(ExportPdf(report), 0, 4))
     End Sub
 
+    ''' <summary>The minor works report prints each RCD disconnection time in its own box.</summary>
+    <Fact>
+    Public Sub MinorWorksReportPrintsBothRCDDisconnectionTimes()
+        Dim c = CType(UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2018, CertificateBase.EnumCertificateType.MinorWork, False), MinorWorksCertificate)
+        c.P3_RCD_Idn_time = "24.1"
+        c.P3_RCD_5Idn_time = "13.7"
+        Dim report As New MW_Report_17
+        report.DataSource = {c}
+        report.Parameters("Color").Value = Color.Blue.ToArgb
+        report.Parameters("UseReview").Value = False
+        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
+        report.ExportToPdf(file)
+        Dim text = EditorJobTests.PdfText(file)
+        IO.File.Delete(file)
+        Assert.Contains("24.1", text)
+        Assert.Contains("13.7", text)
+    End Sub
+
     <Fact>
     Public Sub FireAlarmCertificatePrintsItsEntries()
         Dim c = CType(UKForms.NewCertificate(CreateCertificate.EnumStandard.BS5839_1_2017, CertificateBase.EnumCertificateCategory.FireAlarm_ACCEPTANCE, False), FireAlarm1_Acceptance)
