@@ -136,7 +136,7 @@ Public Class MW_TabPages
                             Dim d As DBRow = e.MobileEOM_Test(0)
 
                             Me.MinorWorks_Page11.P3_Polarity.Text = d.Polarity
-                            Me.MinorWorks_Page11.ComboBoxAFDD.Text = d.Polarity
+                            Me.MinorWorks_Page11.ComboBoxAFDD.Text = d.AFDD
 
                             Me.MinorWorks_Page11.P3_RCD_TIME.Text = d.RCD_t_5IDn
                             Me.MinorWorks_Page11.P3_RCD_button.Text = d.RCD_test

@@ -235,6 +235,26 @@ Public Class EditorJobTests
         End Using
     End Sub
 
+    ''' <summary>The 2026 minor works certificate filled from its circuit's submitted test results takes the AFDD result and the polarity each from its own reading.</summary>
+    <Fact>
+    Public Sub MinorWorks2026FillsTheAFDDResultFromTheCircuitsTests()
+        Using db As New TempDatabase
+            Dim uk As New UKForms With {._main = New FireAlarmDwellingReportTests.TestMain}
+            uk.GridControl1.DataSource = New List(Of CertificateBase)
+            Dim c = CType(UKForms.NewCertificate(CreateCertificate.EnumStandard.BS7671_2026, CertificateBase.EnumCertificateType.MinorWork, False), MinorWorksCertificate_22)
+            Dim circuit As New element(Nothing, 0) With {.useCPD = False}
+            circuit.MobileEOM_Test = New List(Of DBRow) From {New DBRow With {.Polarity = "Correct", .AFDD = "Pass"}}
+            c.ReferencedDesignElement = circuit
+            Dim ctrl = CType(UKForms.GetCertificateControl(c), MW_TabPages_26)
+            Dim frm As New CertificateForm
+            frm.Init(ctrl, c, uk)
+            Confirming(Sub() ctrl.FillFromSelectedCircuit())
+            ctrl.FillAll()
+            Assert.Equal("Correct", c.Test_Polarity)
+            Assert.Equal("Pass", c.AFDD_Test)
+        End Using
+    End Sub
+
     ''' <summary>Status set to Completed in the editor mails the certificate with its PDF to the submission relay (a listener on this machine).</summary>
     <Fact>
     Public Sub CompletedCertificateIsMailedWithItsPdf()
