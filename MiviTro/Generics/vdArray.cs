@@ -295,9 +295,6 @@ namespace MiviTro.Generics
                         if (this._size > 0)
                         {
                             Array.Copy(this._items, 0, destinationArray, 0, this._size);
-                            // The old slots are cleared so the discarded array holds no
-                            // references.
-                            Array.Clear(this._items, 0, this._size);
                         }
                         this._items = destinationArray;
                     }

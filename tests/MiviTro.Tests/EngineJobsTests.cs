@@ -396,6 +396,19 @@ namespace MiviTro.Tests
         }
 
         [Fact]
+        public void Array_made_from_an_array_keeps_its_items_when_it_grows()
+        {
+            string[] items = { "a", "b" };
+            MiviTro.Generics.vdArray<string> array = new MiviTro.Generics.vdArray<string>(items);
+            var walk = array.GetEnumerator();
+            Assert.True(walk.MoveNext());
+            array.AddItem("c");
+            Assert.Equal(new[] { "a", "b" }, items);
+            Assert.Equal("a", walk.Current);
+            Assert.Equal(new[] { "a", "b", "c" }, array.ToArray());
+        }
+
+        [Fact]
         public void Volume_of_a_box_whose_depth_is_no_whole_number_of_steps()
         {
             vdDocument doc = NewDocument();
