@@ -1675,11 +1675,11 @@ namespace MiviTro.Geometry
                 }
             }
 
-            dMeasuredLength = 0;
+            dMeasuredLength -= this[index].Distance3D(this[index - 1]);
 
-            gPoint lastVertex = this[0];
+            gPoint lastVertex = this[index - 1];
 
-            ret.Add(lastVertex);
+            ret.Add(this[0]);
 
             double dLeftMeasurement = dMeasurementLength;
 

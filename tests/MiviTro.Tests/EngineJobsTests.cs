@@ -273,6 +273,22 @@ namespace MiviTro.Tests
             }
         }
 
+        // The path runs 1 along X and then 10 up Y; measuring every 3 leaves 2 over, so the marks
+        // start 1 in, at the corner, and then follow the upright side.
+        [Fact]
+        public void Measure_of_a_polyline_places_the_marks_on_its_segments()
+        {
+            gPoints path = new gPoints(new gPoint(0, 0, 0), new gPoint(1, 0, 0), new gPoint(1, 10, 0));
+            gPoints marks = path.Measure(3);
+            Assert.Equal(6, marks.Count);
+            double[] ys = { 0, 0, 3, 6, 9, 10 };
+            for (int i = 1; i < marks.Count; i++)
+            {
+                Assert.Equal(1.0, marks[i].x, 6);
+                Assert.Equal(ys[i], marks[i].y, 6);
+            }
+        }
+
         // A quarter turn about Y is a pitch of 90 degrees, with no roll or yaw.
         [Fact]
         public void Rotations_of_a_matrix_pitched_a_quarter_turn()
