@@ -350,6 +350,14 @@ namespace MiviTro.Tests
         }
 
         [Fact]
+        public void Inward_offset_of_an_ellipse_past_its_minor_axis_leaves_no_curve()
+        {
+            vdDocument doc = NewDocument();
+            vdEllipse ellipse = new vdEllipse(doc, new gPoint(0, 0, 0), 5, 2, 0, 0, 2 * Math.PI);
+            Assert.Equal(0, ellipse.getOffsetCurve(-3).Count);
+        }
+
+        [Fact]
         public void Text_style_whose_mask_is_off_copies_into_another_drawing()
         {
             vdDocument source = NewDocument();

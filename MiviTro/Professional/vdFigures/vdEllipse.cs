@@ -467,6 +467,8 @@ namespace MiviTro.Professional.vdFigures
             // them. The result is dropped when either axis falls to zero or below. The collection
             // is then empty.
             vdCurves crves = new vdCurves();
+            if (this.MajorLength + offsetDist <= 0 || this.MinorLength + offsetDist <= 0)
+                return crves;
             vdEllipse ellipse = new vdEllipse();
             ellipse.SetUnRegisterDocument(this.Document);
             ellipse.MatchProperties(this, null);
