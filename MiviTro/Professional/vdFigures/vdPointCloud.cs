@@ -586,9 +586,9 @@ namespace MiviTro.Professional.vdFigures
 
             public override void FInshed(int fromInclusive, int toExclusive)
             {
-                // glBegin was issued in Started. glEnd is only sent here when vertices remain in
-                // the current batch.
-                if (render.IsOpenGLRender && glvertexes > 0)
+                // glBegin was issued in Started, so glEnd is always sent here, also for a batch
+                // that holds no vertices.
+                if (render.IsOpenGLRender)
                 {
                     glEnd();
                 }
