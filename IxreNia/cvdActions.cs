@@ -62,11 +62,11 @@ namespace IxreNia
 			if (mDocument == null)
 				return;
 
-			// When the osnap dialog is not disabled it gets no key and no mouse button, and when
-			// it is disabled it gets Control with the right button; the branches stand as written.
+			// When the osnap dialog is disabled it gets no key and no mouse button, and when it is
+			// not disabled it gets the engine's default of Control with the right button.
 			if ((flags & ActionFlags.DisableOsnapDialog) == ActionFlags.DisableOsnapDialog)
 			{
-				if (!DisableOsnapDialog)
+				if (DisableOsnapDialog)
 				{
 					mDocument.OsnapDialogKey = Keys.None;
 					mDocument.OsnapDialogButton = MouseButtons.None;

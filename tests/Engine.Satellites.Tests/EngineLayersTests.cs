@@ -55,6 +55,20 @@ namespace Engine.Satellites.Tests
         }
 
         [Fact]
+        public void ComClientDisablesTheOsnapDialogAndClearTurnsItBackOn()
+        {
+            vdDocument doc = new vdDocumentComponent().Document;
+            doc.New();
+            IxreNia.cvdActions actions = new IxreNia.cvdActions(doc);
+            actions.DisableOsnapDialog = true;
+            Assert.Equal(Keys.None, doc.OsnapDialogKey);
+            Assert.Equal(MouseButtons.None, doc.OsnapDialogButton);
+            actions.Clear();
+            Assert.Equal(Keys.Control, doc.OsnapDialogKey);
+            Assert.Equal(MouseButtons.Right, doc.OsnapDialogButton);
+        }
+
+        [Fact]
         public void ActiveXControlInAFormOpensADrawingAndDrawsItsFigures()
         {
             string file = Path.Combine(mFolder, "opened.vdml");
