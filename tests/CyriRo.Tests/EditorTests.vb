@@ -166,6 +166,30 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub SelectOnSchematicsWithNoMasterRowSelectedDoesNothing()
+        Using dev As New DeviceServer(Outputs)
+            Ui.Run(
+                Sub()
+                    Dim main As New TestMain()
+                    Dim master As New GEMCMaster("127.0.0.1", dev.Port.ToString(), "admin", "pw")
+                    Dim editor As GEMCMasterEditor = OpenEditor(main, master)
+                    Dim grid As DataGridView = Find(Of DataGridView)(editor, "dgvMCMasters")
+                    Dim view As WebView2 = Find(Of WebView2)(editor, "wvMeters")
+                    ' The user clears the master selection, then refreshes: the meters of the last master show again.
+                    grid.ClearSelection()
+                    ToolButton(editor, "ToolStripButton2").PerformClick()
+                    Assert.True(WaitFor(Function() view.DisplayedText <> "" AndAlso grid.Enabled), "refresh did not finish")
+                    main.TreeView1.Nodes.Add("Main board").Nodes.Add(New ReaderNode("Lighting circuit", master.Meters(0).Clone()))
+                    Dim lines As String() = view.DisplayedText.Split({vbCrLf, vbLf}, StringSplitOptions.None)
+                    view.RightClickLine(Array.FindIndex(lines, Function(l) l.Contains("Lighting")))
+                    Dim menu As ContextMenuStrip = CType(GetType(GEMCMasterEditor).GetField("contextMenu", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(editor), ContextMenuStrip)
+                    menu.Items(0).PerformClick()
+                    Assert.Null(main.TreeView1.SelectedNode)
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PostingSettingsAreWrittenBackOnOk()
         Ui.Run(
             Sub()
