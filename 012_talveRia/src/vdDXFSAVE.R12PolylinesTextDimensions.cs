@@ -240,15 +240,15 @@ namespace talveRia
          AddRecord(41, curVE.PenWidth);
 
 
-         // 6 selects a quadratic spline and 5 a cubic one; any other spline flag is written as
+         // 5 selects a quadratic spline and 6 a cubic one; any other spline flag is written as
          // cubic.
          if (curVE.SPlineFlag == VdConstSplineFlag.SFlagQUADRATIC)
          {
-             AddRecord(75, "6");
+             AddRecord(75, "5");
          }
          else
          {
-             AddRecord(75, "5");
+             AddRecord(75, "6");
          }
 
          if (!vec.x.Equals(0.0) || !vec.y.Equals(0.0) || !vec.z.Equals(1.0))
