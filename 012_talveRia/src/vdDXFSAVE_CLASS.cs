@@ -44,13 +44,13 @@ namespace talveRia
 
                     switch (j)
                     {
-                        case VdConstVerJust.vdTextVertTop:
+                        case VdConstVerJust.vdTextVertBottom:
                             Att = 7;
                             break;
                         case VdConstVerJust.vdTextVertMiddle:
                             Att = 4;
                             break;
-                        case VdConstVerJust.vdTextVertBottom:
+                        case VdConstVerJust.vdTextVertTop:
                         case VdConstVerJust.vdTextVertLine:
                             Att = 1;
                             break;
@@ -60,13 +60,13 @@ namespace talveRia
                 case VdConstHorJust.vdTextHorRight:
                     switch (j)
                     {
-                        case VdConstVerJust.vdTextVertTop:
+                        case VdConstVerJust.vdTextVertBottom:
                             Att = 9;
                             break;
                         case VdConstVerJust.vdTextVertMiddle:
                             Att = 6;
                             break;
-                        case VdConstVerJust.vdTextVertBottom:
+                        case VdConstVerJust.vdTextVertTop:
                         case VdConstVerJust.vdTextVertLine:
                             Att = 3;
                             break;
@@ -76,13 +76,13 @@ namespace talveRia
                     {
                         switch (j)
                         {
-                            case VdConstVerJust.vdTextVertTop:
+                            case VdConstVerJust.vdTextVertBottom:
                                 Att = 8;
                                 break;
                             case VdConstVerJust.vdTextVertMiddle:
                                 Att = 5;
                                 break;
-                            case VdConstVerJust.vdTextVertBottom:
+                            case VdConstVerJust.vdTextVertTop:
                             case VdConstVerJust.vdTextVertLine:
                                 Att = 2;
                                 break;
@@ -93,8 +93,8 @@ namespace talveRia
             }
           
 
-            // The attachment point numbers the 3x3 grid row by row from the top left. Top gives 7
-            // to 9, middle gives 4 to 6, and bottom or baseline gives 1 to 3. Left, center and
+            // The attachment point numbers the 3x3 grid row by row from the top left. Top or
+            // baseline gives 1 to 3, middle gives 4 to 6, and bottom gives 7 to 9. Left, center and
             // right add 0, 1 and 2 in that order. Any combination not matched above keeps the
             // default of 1.
             AddRecord(71,Att.ToString());
