@@ -47,6 +47,7 @@ namespace talveRia
                 case 39:
                 case 41:
                 case 43:
+                case 47:
                 case 100:
                     // 1004 and 310 share buckets with string codes but carry length-prefixed
                     // bytes, so they are singled out before the string default.
@@ -75,7 +76,6 @@ namespace talveRia
                 case 22: // ((this.code >= 210) && (this.code < 240))
                 case 23: // ((this.code >= 210) && (this.code < 240))
                 case 46:
-                case 47:
                 case 101: 
                 case 102: 
                 case 103: 
@@ -92,7 +92,6 @@ namespace talveRia
                 case 37:
                 case 38:
                 case 40:
-                case 45:
                 case 106:
                     retval = 4;
                     break;
@@ -100,6 +99,7 @@ namespace talveRia
                 case 9: // ((this.code >= 90) && (this.code < 100))
                 case 42:
                 case 44:
+                case 45:
                     retval = 5;
                     break;
 

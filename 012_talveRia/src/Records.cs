@@ -44,6 +44,7 @@ namespace talveRia
                 case 39:
                 case 41:
                 case 43:
+                case 47:
                 case 100:
                     if ((code == 1004))
                     {
@@ -67,7 +68,6 @@ namespace talveRia
                 case 22:
                 case 23:
                 case 46:
-                case 47:
                 case 101:
                 case 102:
                 case 103:
@@ -82,12 +82,12 @@ namespace talveRia
                 case 37:
                 case 38:
                 case 40:
-                case 45:
                 case 106:
                     return 4;
                 case 9:
                 case 42:
                 case 44:
+                case 45:
                     return 5;
                 case 29:
                     return 8;

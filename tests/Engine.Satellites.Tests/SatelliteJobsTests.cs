@@ -220,6 +220,29 @@ namespace Engine.Satellites.Tests
         }
 
         [Fact]
+        public void BinaryDxfGradientHatchKeepsItsNameAndTheFigureAfterIt()
+        {
+            string file = Path.Combine(mFolder, "gradient.dxf");
+            using (BinaryWriter w = new BinaryWriter(File.Create(file)))
+            {
+                Action<short, string> text = (code, value) => { w.Write(code); w.Write(System.Text.Encoding.ASCII.GetBytes(value + "\0")); };
+                w.Write(System.Text.Encoding.ASCII.GetBytes("AutoCAD Binary DXF\r\n\x1a\0"));
+                text(0, "SECTION"); text(2, "ENTITIES");
+                // A gradient hatch: 450 to 453 hold 32-bit integers, 460 a double and 470 the gradient's name.
+                text(0, "HATCH"); text(8, "0");
+                w.Write((short)450); w.Write(1); w.Write((short)451); w.Write(0); w.Write((short)452); w.Write(0); w.Write((short)453); w.Write(2);
+                w.Write((short)460); w.Write(0.0);
+                text(470, "SPHERICAL");
+                text(0, "CIRCLE"); text(8, "0"); w.Write((short)40); w.Write(2.5);
+                text(0, "ENDSEC"); text(0, "EOF");
+            }
+            vdDocument doc = NewDocument();
+            Assert.True(doc.Open(file));
+            Assert.Equal(MiviTro.Render.vdGdiPenStyle.GradientType.Spherical, Find<vdPolyhatch>(doc).HatchProperties.gradientTypeProp);
+            Assert.Equal(2.5, Find<vdCircle>(doc).Radius, 6);
+        }
+
+        [Fact]
         public void DwgWithoutTheNativeConverterFailsAndDxfStillSaves()
         {
             vdDocument doc = NewDocument();
