@@ -443,5 +443,22 @@ namespace MiviTro.Tests
             Assert.True(box.Volume(0.3, out volume));
             Assert.Equal(4.0, volume, 6);
         }
+
+        [Fact]
+        public void Material_mesh_maps_the_faces_of_a_later_batch_from_their_own_vertices()
+        {
+            vdPolyface mesh = new vdPolyface(new gPoints(new[] { new gPoint(0, 0, 0), new gPoint(1, 0, 0), new gPoint(0, 1, 0) }),
+                new Int32Array(new[] { 1, 2, 3, 3, -1, 1, 2, 3, 3, -1 }));
+            MiviTro.Render.vdGdiPenStyle pen = new MiviTro.Render.vdGdiPenStyle(Color.Red, 255);
+            pen.MaterialBind = new MiviTro.Render.ImageBind();
+            pen.MaterialMatrix = new Matrix();
+            var fill = typeof(vdPolyface).GetMethod("fillnormal", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+            object[] first = { null, pen, 3, new gPoint(), 0, 1, null, null, null, null, null };
+            object[] second = { null, pen, 3, new gPoint(), 5, 1, null, null, null, null, null };
+            fill.Invoke(mesh, first);
+            fill.Invoke(mesh, second);
+            // Both faces use the same three vertices, so both batches get the same texture coordinates.
+            Assert.Equal((double[])first[9], (double[])second[9]);
+        }
     }
 }

@@ -3399,7 +3399,7 @@ namespace MiviTro.Professional.vdFigures
                     ntexpos2 = polPos * (stride * 2);
                     for (int j = 0; j < stride; j++)
                     {
-                        gPoint tp1 = VertexList[Math.Abs(pos[j]) + ((offset / 5) * 4) - 1];
+                        gPoint tp1 = VertexList[Math.Abs(pos[j]) - 1];
                         double px = m.A00 * tp1.x + m.A10 * tp1.y + m.A20 * tp1.z;
                         double py = m.A01 * tp1.x + m.A11 * tp1.y + m.A21 * tp1.z;
                         double pz = 0;
