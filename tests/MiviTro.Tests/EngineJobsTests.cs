@@ -460,5 +460,14 @@ namespace MiviTro.Tests
             // Both faces use the same three vertices, so both batches get the same texture coordinates.
             Assert.Equal((double[])first[9], (double[])second[9]);
         }
+
+        [Fact]
+        public void Layer_filter_whose_line_weight_is_cleared_is_empty_again()
+        {
+            vdLayersFilterClass filter = new vdLayersFilterClass();
+            filter.LineWeight = "25";
+            filter.LineWeight = "";
+            Assert.True(filter.IsFilterEmpty());
+        }
     }
 }

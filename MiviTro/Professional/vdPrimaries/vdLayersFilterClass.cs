@@ -229,11 +229,11 @@ namespace MiviTro.Professional.vdPrimaries
         {
             get { return mLineWeight; }
             // Normalises to the "LW_" form so comparisons against layer.LineWeight.ToString() and
-            // ToDXFstring's Substring(3) see the prefix.
+            // ToDXFstring's Substring(3) see the prefix. An empty value clears the condition.
             set
             {
                 mLineWeight = value;
-                if (!mLineWeight.StartsWith("LW_", StringComparison.InvariantCultureIgnoreCase))
+                if (mLineWeight != "" && !mLineWeight.StartsWith("LW_", StringComparison.InvariantCultureIgnoreCase))
                     mLineWeight = "LW_" + mLineWeight;
             }
         }
