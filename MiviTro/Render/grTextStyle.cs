@@ -402,12 +402,12 @@ namespace MiviTro.Render
                 ResNoteStyle.FontFile = DefaultTTFName;
                 ResNoteStyle.Calculate();
             }
-            // The local instance is replaced by the copy registered in the global table, and the
-            // temporary is only used to build the key. FindFromGlobals returns null if the key was
-            // never registered, for example when the fallback font failed to calculate.
-            ResNoteStyle = FindFromGlobals(ResNoteStyle.AsGlobalsString(ResNoteStyle.Extra));
+            // The copy registered in the global table is returned, and the temporary is only used
+            // to build the key, then disposed. FindFromGlobals returns null if the key was never
+            // registered, for example when the fallback font failed to calculate.
+            grTextStyle globalStyle = FindFromGlobals(ResNoteStyle.AsGlobalsString(ResNoteStyle.Extra));
             ResNoteStyle.Dispose();
-            return ResNoteStyle;
+            return globalStyle;
         }
 
         /// <summary>
