@@ -101,14 +101,14 @@ namespace talveRia
                     if (!item.Deleted)
                         AddAtribute(item, mInsert.Handle.ToStringValue(), add67);
                 }
+                AddRecord(0, "SEQEND");
+                // SEQEND ends the attribute list, and it needs its own handle. It points back to the
+                // insert through 330.
+                AddRecord(5, new vdHandle(MainDoc.CreateNewHandle()).ToStringValue());
+                AddRecord(330, mInsert.Handle.ToStringValue());
+                AddRecord(100, "AcDbEntity");
+                AddRecord(8, StringToDXF(ValidateTableName(mInsert.Layer.Name)));
             }
-            AddRecord(0, "SEQEND");
-            // SEQEND ends the attribute list, and it needs its own handle. It points back to the
-            // insert through 330.
-            AddRecord(5, new vdHandle(MainDoc.CreateNewHandle()).ToStringValue());
-            AddRecord(330, mInsert.Handle.ToStringValue());
-            AddRecord(100, "AcDbEntity");
-            AddRecord(8, StringToDXF(ValidateTableName(mInsert.Layer.Name)));
         }
         /// <summary>
         /// This writes a single boundary loop for a figure that is hatched as a whole. After the

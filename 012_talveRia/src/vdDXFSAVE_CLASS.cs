@@ -613,15 +613,15 @@ namespace talveRia
                         AddAtribute(current7, en.Handle.ToStringValue(), add67 );
                     }
                 }
-            }
 
-            // SEQEND is always written here, even when no attributes were written. It gets a newly
-            // created handle and is owned by the insert.
-            AddRecord(0, "SEQEND");
-            AddRecord(5, new vdHandle(MainDoc.CreateNewHandle()).ToStringValue());
-            AddRecord(330, en.Handle.ToStringValue());
-            AddRecord(100, "AcDbEntity");
-            AddRecord(8, StringToDXF(ValidateTableName(en.Layer.Name)));
+                // SEQEND closes the attributes written above. It gets a newly created handle and
+                // is owned by the insert.
+                AddRecord(0, "SEQEND");
+                AddRecord(5, new vdHandle(MainDoc.CreateNewHandle()).ToStringValue());
+                AddRecord(330, en.Handle.ToStringValue());
+                AddRecord(100, "AcDbEntity");
+                AddRecord(8, StringToDXF(ValidateTableName(en.Layer.Name)));
+            }
             
         }
 

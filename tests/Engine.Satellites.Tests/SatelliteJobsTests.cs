@@ -163,6 +163,19 @@ namespace Engine.Satellites.Tests
         }
 
         [Fact]
+        public void DxfSavedInsertWithoutAttributesHasNoSequenceEnd()
+        {
+            vdDocument doc = NewDocument();
+            vdBlock block = new vdBlock(doc, "PLAIN");
+            block.Entities.AddItem(new vdLine(doc, new gPoint(0, 0, 0), new gPoint(1, 0, 0)));
+            doc.Blocks.AddItem(block);
+            doc.Model.Entities.AddItem(new vdInsert(doc, block, new gPoint(0, 0, 0), 0, 1, 1, 1));
+            string saved = Path.Combine(mFolder, "plain.dxf");
+            Assert.True(new talveRia.vdDXFSAVE().SaveDXF(doc, saved));
+            Assert.DoesNotContain("SEQEND", File.ReadAllLines(saved).Select(l => l.Trim()));
+        }
+
+        [Fact]
         public void DxfSaveWritesTheDrawingWithAMultilineOfOneVertex()
         {
             vdDocument doc = NewDocument();
