@@ -120,6 +120,7 @@ Public Class EditCables
             Next
             If tInstallationNode Is Nothing Then
                 tInstallationNode = tInstallationHolder.Nodes.Add(ComboBoxInstallationPhase.SelectedItem)
+                tInstallationNode.ExtendedTag = ComboBoxInstallationPhase.SelectedIndex
             End If
 
             Dim tCatNode As TreeNode = Nothing
