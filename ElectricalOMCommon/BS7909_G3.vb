@@ -16,8 +16,8 @@ Public Class BS7909_G3
     End Sub
 
     ''' <summary>
-    ''' Readable and writable properties are copied by reflection. Support PDFs and comments are
-    ''' cloned item by item into the new record's lists.
+    ''' Readable and writable properties are copied by reflection. Schedule rows, support PDFs and
+    ''' comments are cloned item by item into the new record's lists.
     ''' </summary>
     Public Overrides Function Clone() As CertificateBase
         Dim s As New BS7909_G3
@@ -27,6 +27,12 @@ Public Class BS7909_G3
                 s.GetType().GetProperty(prop.Name).SetValue(s, prop.GetValue(Me, Nothing), Nothing)
             End If
         Next
+        If Me.Schedule_Array IsNot Nothing Then
+            s.Schedule_Array = New List(Of BS7909_G3_Array)
+            For Each def In Me.Schedule_Array
+                s.Schedule_Array.Add(def.Clone(s))
+            Next
+        End If
         If SupportPDFs IsNot Nothing AndAlso SupportPDFs.Count > 0 Then
             For Each def In SupportPDFs
                 s.SupportPDFs.Add(def.Clone)

@@ -26,14 +26,19 @@ Public Class Solar_PV_System_Verification_Certificate
             ' Public fields such as _InspectionItems and InspectionExcludeAll are not returned by
             ' GetProperties; _InspectionItems keeps its constructor value in the copy.
             If info.CanRead AndAlso info.CanWrite AndAlso Not info.Name.Contains("SupplySettings") AndAlso Not info.Name.Contains("InspectrionItems") Then
-                ' Values are assigned as the getters return them. String_Array therefore ends up
-                ' as the same list instance in both records, and the Sign_File properties store
-                ' the value that has already passed through getRelativeFilePath, not the raw
-                ' stored field.
+                ' Values are assigned as the getters return them, so the Sign_File properties
+                ' store the value that has already passed through getRelativeFilePath, not the
+                ' raw stored field. String_Array is shared here and replaced below.
                 Newrecord.GetType.GetProperty(info.Name).SetValue(Newrecord, info.GetValue(Me, Nothing), Nothing)
             End If
 
         Next
+        If Me.String_Array IsNot Nothing Then
+            Newrecord.String_Array = New List(Of Solar_PV_Array)
+            For Each sa In Me.String_Array
+                Newrecord.String_Array.Add(sa.Clone(Newrecord))
+            Next
+        End If
 
         ' Each supporting PDF is cloned item by item into the new record. A null or empty source
         ' list is skipped without error.
@@ -563,8 +568,8 @@ Public Class Solar_PV_System_Verification_Certificate
         End Get
     End Property
     ''' <summary>
-    ''' Clone shares this list by reference. Adding, removing or editing strings on a copy also
-    ''' affects the record it was cloned from.
+    ''' Clone gives the copy its own list of cloned strings, so editing a copy leaves the record it
+    ''' was cloned from unchanged.
     ''' </summary>
     Public Property String_Array() As List(Of Solar_PV_Array)
         Get

@@ -51,4 +51,19 @@ Public Class CertificateJobTests
         End Try
     End Sub
 
+    ''' <summary>A copied solar PV or completion schedule certificate has its own rows: editing the copy's leaves the original's.</summary>
+    <Fact>
+    Public Sub CopiedCertificateKeepsItsOwnRows()
+        Dim pv As New Solar_PV_System_Verification_Certificate
+        pv.String_Array.Add(New Solar_PV_Array With {.No = "1"})
+        Dim pvCopy = CType(pv.Clone(), Solar_PV_System_Verification_Certificate)
+        pvCopy.String_Array(0).No = "2"
+        pvCopy.String_Array.Add(New Solar_PV_Array)
+        Assert.Equal("1", Assert.Single(pv.String_Array).No)
+        Dim g3 As New BS7909_G3
+        g3.Schedule_Array.Add(New BS7909_G3_Array)
+        CType(g3.Clone(), BS7909_G3).Schedule_Array.Clear()
+        Assert.Single(g3.Schedule_Array)
+    End Sub
+
 End Class
