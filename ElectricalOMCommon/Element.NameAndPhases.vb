@@ -43,6 +43,9 @@ Partial Public Class element
         If new_rvt_EOM_kind <> Rvt_EOM_Kind Then
             Return True
         End If
+        If new_3ph <> (type = 3) OrElse new_phase <> phaseForSwitchBoardPropertyGrid Then
+            Return True
+        End If
         Return False
     End Function
     Public Shared Function Rvt_Phase(ByVal node As Tree.TreeNode) As String

@@ -157,4 +157,14 @@ Public Class CircuitCalcTests
         Assert.Equal(110.0, copy.DischargeVolts)
     End Sub
 
+    <Fact>
+    Public Sub ARevitCircuitNeedsUpdateWhenOnlyItsPhasesChange()
+        ' A single-phase circuit on L1 with the same way and kind.
+        Dim fc As New element(Nothing, 0) With {.Rvt_Way = "3", .Rvt_EOM_Kind = "Lighting"}
+
+        Assert.False(fc.Rvt_needs_update("3", "Lighting", False, element.EnumPhaseForSwitchBoard.L1))
+        Assert.True(fc.Rvt_needs_update("3", "Lighting", False, element.EnumPhaseForSwitchBoard.L2))
+        Assert.True(fc.Rvt_needs_update("3", "Lighting", True, element.EnumPhaseForSwitchBoard.L1))
+    End Sub
+
 End Class
