@@ -346,6 +346,7 @@ Public Class EEOScenario
         Next
 
         For Each c As Chromosome In _epocs(_running_epoc)
+            c.CompareCost = 0
             For Each o As Objective In _objectives
                 Dim friction As Double = 1
                 If o = Objective.MaxLosses Or o = Objective.MinLosses Then

@@ -104,4 +104,21 @@ Public Class LoadScheduleTests
             End Sub)
     End Sub
 
+    ' A chromosome kept into the next epoch is normalised again and keeps its cost, 1 as the
+    ' maximum, rather than adding the new cost to the old.
+    <Fact>
+    Public Sub ASurvivorKeepsItsNormalisedCostInTheNextEpoch()
+        Dim scenario As New EEOScenario("", Nothing, 1, 1, "", 1, 0, 0)
+        Dim survivor As New Chromosome(New List(Of Gene))
+        survivor.RunCost(EEOScenario.Objective.MinCapital) = Enumerable.Range(1, 12).ToDictionary(Function(m) m, Function(m) 10.0)
+        Dim hidden = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        GetType(EEOScenario).GetField("_objectives", hidden).SetValue(scenario, New List(Of EEOScenario.Objective) From {EEOScenario.Objective.MinCapital})
+        CType(GetType(EEOScenario).GetField("_epocs", hidden).GetValue(scenario), Dictionary(Of Integer, List(Of Chromosome))).Add(0, New List(Of Chromosome) From {survivor})
+
+        scenario.NormiliseCosts()
+        scenario.NormiliseCosts()
+
+        Assert.Equal(1.0, survivor.CompareCost)
+    End Sub
+
 End Class
