@@ -43,7 +43,7 @@ Partial Public Class element
         If new_rvt_EOM_kind <> Rvt_EOM_Kind Then
             Return True
         End If
-        If new_3ph <> (type = 3) OrElse new_phase <> phaseForSwitchBoardPropertyGrid Then
+        If new_3ph <> (type = 3) OrElse (Not new_3ph AndAlso new_phase <> phaseForSwitchBoardPropertyGrid) Then
             Return True
         End If
         Return False
