@@ -59,6 +59,10 @@ Partial Public Class PDEditor
         If TreeView1.SelectedNode Is Nothing Then
             Exit Sub
         End If
+        ' An empty list (no other family to pick) leaves SelectedIndex at -1.
+        If ComboBoxAvailableDevicesForDiscrimination.SelectedIndex < 0 Then
+            Exit Sub
+        End If
 
         If TypeOf Me._x Is DeviceFamelyXBinder Then
             Dim D As DeviceFamelyXBinder = Me._x

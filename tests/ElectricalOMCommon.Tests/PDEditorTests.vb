@@ -73,6 +73,32 @@ Public Class PDEditorTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DeleteOnTheOnlyFamilyOfItsMakerLeavesItsTablesAsTheyAre()
+        ProgramData.StartHost()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "eom-pdeditor-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(folder, "c:", "tmp"))
+        Dim previous = Environment.CurrentDirectory
+        Environment.CurrentDirectory = folder
+        Try
+            Call New XElement("Manufactures").Save("c:\tmp\gdevs.xml")
+            Catalogue().Save("c:\tmp\devs.xml")
+            Using editor As New PDEditor() With {.pdselector = InitVariables.ProdectiveDeviceSelector}
+                editor.Show()
+                Dim tree = FormDriver.Find(Of TreeView)(editor, "TreeView1")
+                tree.SelectedNode = tree.Nodes.Find("Test fuses\Fuses\gG fuse", True).Single()
+                ' The maker has no other family, so the downstream list is empty.
+                Dim tabs = FormDriver.Find(Of TabControl)(editor, "TabControl1")
+                tabs.SelectedTab = tabs.TabPages("TabPageDiscriminationTables")
+                Dim before = tree.SelectedNode.Tag.ToString()
+                FormDriver.Find(Of Button)(editor, "ButtonDeleteDescrimination").PerformClick()
+                Assert.Equal(before, tree.SelectedNode.Tag.ToString())
+            End Using
+        Finally
+            Environment.CurrentDirectory = previous
+        End Try
+    End Sub
+
     ''' <summary>Types a value into a cell of the grid as a user does.</summary>
     Private Shared Sub Type(grid As DataGridView, row As Integer, column As Integer, text As String)
         grid.CurrentCell = grid.Rows(row).Cells(column)
