@@ -481,7 +481,7 @@ Partial Public Class PDEditor
                         End If
                         ' Only this branch adds a copy of the parsed element. The other branches
                         ' add pastedXml itself.
-                        CType(_x, DeviceFamelyXBinder).x.Add(New XElement(pastedXml))
+                        CType(_x, DeviceFamelyXBinder).x.Element("Devices").Add(New XElement(pastedXml))
                         TreeView1.BeginUpdate()
                         TreeView1.Nodes.Clear()
                         LoadDevs(genDevs)

@@ -225,6 +225,22 @@ Public Class PDEditorButtonJobTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ADeviceClipPastedOntoAFamilyJoinsItsDevices()
+        WithEditor(
+            Sub(editor, tree)
+                Node(tree, "MCCBs\TM 400\400 A")
+                Dim menu = tree.ContextMenuStrip.Items
+                menu.Find("ClipCopyToolStripMenuItem", False).Single().PerformClick()
+                Dim family = Node(tree, "MCCBs\TM 400")
+                menu.Find("ClipPasteToolStripMenuItem", False).Single().PerformClick()
+
+                ' The tree is built anew from the catalogue; the family shows both devices.
+                Assert.Equal(2, CType(family.Tag, XElement).<Devices>.<DeviceIn>.Count())
+                Assert.Equal({"400 A", "400 A"}, tree.Nodes.Find("Test devices\MCCBs\TM 400", True).Single().Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+            End Sub)
+    End Sub
+
     ''' <summary>log-log interpolation between two curve points (I, t).</summary>
     Private Shared Function CurrentAt(t As Double, i1 As Double, t1 As Double, i2 As Double, t2 As Double) As Double
         Dim a = (Math.Log10(t2) - Math.Log10(t1)) / (Math.Log10(i2) - Math.Log10(i1))
