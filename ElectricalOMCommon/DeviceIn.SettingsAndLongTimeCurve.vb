@@ -223,8 +223,6 @@ Partial Public Class DeviceIn
 
         Dim Setting As DeviceSetting
 
-        RelayEF = False
-
         ' Without settings, or without a list, the plain rating is returned.
         If Me.HasSettings = False Then
             Return NewIr

@@ -67,6 +67,23 @@ Public Class ProtectiveDeviceTests
     End Sub
 
     <Fact>
+    Public Sub RelayGivesItsEarthFaultIrWhenAskedForIt()
+        Dim x = <M Name="Test relays" Version="1">
+                    <T Id="TR" Name="Relays" Type=<%= CInt(DeviceType.EnumDeviceInType.Relay) %>>
+                        <F Id="FR" Name="Relay" Compliance="IEC 60255" TrippingType="0">
+                            <Devices><D Id="R1" Rating="1"><Settings><LCs/></Settings></D></Devices>
+                        </F>
+                    </T>
+                </M>
+        Dim relay = New Manufacture(x).DeviceTypesList(0).DeviceFamelyList(0).DeviceInList(0)
+        Dim s = CType(relay.Settings(0).Selected, DeviceIn.DeviceSettingRelay)
+        s.Ir = 0.8
+        s.IrEF = 0.2
+        Assert.Equal(0.8, relay.getIr(relay.Settings))
+        Assert.Equal(0.2, relay.getIr(relay.Settings, True))
+    End Sub
+
+    <Fact>
     Public Sub RemovingADownstreamFamilysTableKeepsTheOtherFamilysTable()
         ' One upstream device with discrimination tables against two downstream families.
         Dim up As New DeviceFamelyXBinder(<F Id="UP"/>)
