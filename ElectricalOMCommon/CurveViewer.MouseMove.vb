@@ -118,8 +118,9 @@ Partial Public Class CurveViewer
 
 
             ' The upstream device is read from its minimum curve when present, otherwise its
-            ' maximum. The downstream device is always read from its maximum. Earth mode uses the
-            ' earth curves instead, and without a downstream earth maximum no margin is drawn.
+            ' maximum. The downstream device is always read from its maximum, and without one
+            ' (an RCD has none) no margin is drawn. Earth mode uses the earth curves instead, and
+            ' without a downstream earth maximum no margin is drawn.
             Dim cmax As vdPolyline = If(Not curveInstance.FigureMin Is Nothing, curveInstance.FigureMin, curveInstance.FigureMax)
 
             If Me.PDViewer.ToolStripComboBoxCurves.SelectedIndex = 2 AndAlso Not curveInstance.FigureEarthMax Is Nothing Then
@@ -137,6 +138,7 @@ Partial Public Class CurveViewer
                     Return Nothing
                 End If
             End If
+            If c Is Nothing Then Return Nothing
 
             ' The vertical line reaches far beyond the plot so it crosses any curve at this
             ' current. Only the first intersection is used.

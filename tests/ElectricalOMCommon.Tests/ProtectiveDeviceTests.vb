@@ -84,6 +84,32 @@ Public Class ProtectiveDeviceTests
     End Sub
 
     <Fact>
+    Public Sub ManualStudyDrawsNoGradingMarginDownToAnRcd()
+        ProgramData.StartHost()
+        Dim x = <M Name="Test RCDs" Version="1">
+                    <T Id="TD" Name="RCDs" Type=<%= CInt(DeviceType.EnumDeviceInType.RCD) %>>
+                        <F Id="FD" Name="RCD" Compliance="BS EN 61008" TrippingType="0">
+                            <Devices><D Id="D40" Rating="40"/></Devices>
+                        </F>
+                    </T>
+                </M>
+        Dim rcd = New Manufacture(x).DeviceTypesList(0).DeviceFamelyList(0).DeviceInList(0)
+        Using viewer As New PDViewer
+            Dim cv = viewer.CurveViewer1
+            cv.StandAlone = True
+            viewer.initSchema("")
+            Dim up As New SelectivityItemDevice With {.Parallel = 1, .Derating = 1, .VoltageStep = 1}
+            Dim down As New SelectivityItemDevice With {.Parallel = 1, .Derating = 1, .VoltageStep = 1, ._upstream_devise_for_GM = up}
+            Dim fuse As New CurveViewer.CurveInstance(cv, LoadFuses()(100), CurveViewer.CurveInstance.EnumDeviceInOrigin.Overcurrent, up, Nothing, 0)
+            Dim rcdCurve As New CurveViewer.CurveInstance(cv, rcd, CurveViewer.CurveInstance.EnumDeviceInOrigin.RCD, down, Nothing, 1)
+            cv.ManualSelectivity = True
+            cv.SelectedDeviceForGM = down
+            cv.GMPoint = fuse.FigureMax.VertexList(2)
+            Assert.Null(cv.getGrandingMargin())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RemovingADownstreamFamilysTableKeepsTheOtherFamilysTable()
         ' One upstream device with discrimination tables against two downstream families.
         Dim up As New DeviceFamelyXBinder(<F Id="UP"/>)
