@@ -96,7 +96,6 @@ Partial Public Class CurveViewer
                             Return Nothing
                         End If
                     Next
-                    If IsNothing(nextInstance.FigureMax) Then Return Nothing
                 End If
 
 
