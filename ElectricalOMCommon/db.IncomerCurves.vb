@@ -387,14 +387,14 @@ Partial Public Class db
     ''' Derives the transformer resistance and reactance from percent impedance, kVA and cosf. Both
     ''' outputs are zeroed first, and False is returned when details are off or any of kVA, Z% or
     ''' cosf is zero or less. Example: 5 %, 240 V, 50 kVA gives zTx = 0.05 * 57600 / 50000 = 0.0576
-    ''' ohm. With cosf 1 the ratio is 1, so r = x = 0.0576 / √2 ≈ 0.0407 ohm.
+    ''' ohm. The ratio is X/R, so r = zTx * cosf: with cosf 1, r = 0.0576 ohm and x = 0.
     ''' </summary>
     Public Function SplitTxRX(ByRef r As Double, ByRef x As Double) As Boolean
         r = 0 : x = 0
         If Not _TransformerDetails OrElse _TransformerKVA <= 0 OrElse _TransformerZ_per <= 0 OrElse _TransformerCosf <= 0 Then Return False
         Dim vn = _TransformerVoltsPhase
         Dim zTx = _TransformerZ_per / 100 * vn * vn / (_TransformerKVA * 1000)
-        Dim ratio = 1 / _TransformerCosf
+        Dim ratio = Math.Tan(Math.Acos(TransformerCosf))
         r = zTx / Math.Sqrt(1 + ratio * ratio)
         x = Math.Sqrt(Math.Max(0, zTx * zTx - r * r))
         Return True

@@ -147,6 +147,17 @@ Public Class CircuitCalcTests
     End Sub
 
     <Fact>
+    Public Sub AUnityPowerFactorTransformerSplitsIntoResistanceAlone()
+        ' 5 % on 240 V and 50 kVA is 0.0576 Ω, all of it resistance at cosf 1.
+        Dim tx As New db With {._TransformerDetails = True, ._TransformerZ_per = 5, ._TransformerVoltsPhase = 240, ._TransformerKVA = 50, ._TransformerCosf = 1}
+        Dim r, x As Double
+
+        Assert.True(tx.SplitTxRX(r, x))
+        Assert.Equal(0.0576, r, 9)
+        Assert.Equal(0, x, 9)
+    End Sub
+
+    <Fact>
     Public Sub ACopiedBatterySetupKeepsItsDischargeVoltage()
         ' A supply copy takes its battery setup through Clone.
         Dim battery As New supply.BateryIsc With {.Cells = 55, .DischargeVolts = 110}
