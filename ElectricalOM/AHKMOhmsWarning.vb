@@ -20,8 +20,10 @@ Public Class AHKMOhmsWarning
   End Sub
 
   Private Sub TextBoxEx1_TextChanged(sender As Object, e As EventArgs) Handles TextBoxEx1.TextChanged
-    ' Typing selects the apply-to-all option first, so Checked below is always True and empty text
+    ' The designer's starting text comes before the form has a handle and picks no option. Typing
+    ' selects the apply-to-all option first, so Checked below is always True and empty text
     ' disables OK.
+    If Not IsHandleCreated Then Exit Sub
     RadioButton2.Checked = True
     If TextBoxEx1.Text.Length = 0 Then
       OK_Button.Enabled = Not RadioButton2.Checked

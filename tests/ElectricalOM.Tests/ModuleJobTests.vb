@@ -319,6 +319,26 @@ Public Class ModuleJobTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The insulation resistance warning opens with no option chosen and OK off, so Enter takes no
+    ''' default; typing a value chooses the apply-to-all option and lets OK on.
+    ''' </summary>
+    <Fact>
+    Public Sub InsulationWarningWaitsForTheUsersChoice()
+        Ui.Run(
+            Sub()
+                Using warning As New Global.ElectricalOM.AHKMOhmsWarning
+                    warning.Show()
+                    Application.DoEvents()
+                    Assert.False(Ctl(Of RadioButton)(warning, "RadioButton2").Checked)
+                    Assert.False(Ctl(Of Button)(warning, "OK_Button").Enabled)
+                    Ctl(Of TextBox)(warning, "TextBoxEx1").Text = ">200"
+                    Assert.True(Ctl(Of RadioButton)(warning, "RadioButton2").Checked)
+                    Assert.True(Ctl(Of Button)(warning, "OK_Button").Enabled)
+                End Using
+            End Sub)
+    End Sub
+
     ''' <summary>A board with two circuits and a spare way, as the Revit browser's export writes it.</summary>
     Private Shared ReadOnly RevitExport As XElement =
         <elementOM id="1015" isSpare="False" isSpace="False" startSlot="" txt="DB1" isPanel="True" FamilyInstanceId="1015" MaxWays="0" level="" poles="3" ph_label="L1L2L3" rvt_id="1020" length="9.144" volts="230" true_load="3600" true_load_a="1200" true_load_b="1200" true_load_c="1200" apparent_load="4000" apparent_load_a="1333.3333333333333" apparent_load_b="1333.3333333333333" apparent_load_c="1333.3333333333333" apparent_current="10.0408742467761" apparent_current_a="10.0408742467761" apparent_current_b="10.0408742467761" apparent_current_c="10.0408742467761" pf="0.9" rating="20" num="1" system_type="PowerCircuit" load_class="" load_name="DB1" EOM_ATS="" EOM_Kind="0:0" EOM_Kind_Source="" EOM_supplied_by_source="False" txt_sys="DB1">
