@@ -401,7 +401,7 @@ Partial Public Class CircuitDetailsDataGrids
                     e.Handled = True
                     e.SuppressKeyPress = True
                     ' Deferred until the key event has finished.
-                    BeginInvoke(Sub() dg.CurrentCell = dg.Rows(row).Cells(col))
+                    BeginInvoke(Sub() OpenListBox(dg, row, col))
                     Exit Sub
                 End If
             End If

@@ -375,6 +375,27 @@ Public Class DetailsTests
         Return net
     End Function
 
+    ''' <summary>With "Edit in cells" on, F2 on a circuit's header list cell opens the cell's list of values.</summary>
+    <Fact>
+    Public Sub F2OnAHeaderListCellOpensItsList()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                net.Project.TreeView1.SelectedNode = net.ThreePhase.Parent
+                texts.AddRange(Answering(Of Form)(Sub() Ctl(Of TabControl)(net.Project, "TabControl2").SelectedTab = Ctl(Of TabPage)(net.Project, "TabPageCircuitsDetails"), Nothing))
+                Dim editor = net.Project.CircuitsDetailsEditor
+                CType(Member(editor, "ToolStripButtonEditInCells"), ToolStripButton).PerformClick()
+                Dim details = Member(editor, "_tpn")
+                Dim grid = Ctl(Of DataGridView)(details, "DataGridViewLoad")
+                grid.CurrentCell = grid.Rows(0).Cells(15)
+                Invoke(details, "CellEdit_KeyDown", grid, New KeyEventArgs(Keys.F2))
+                For i = 1 To 5 : Application.DoEvents() : Next
+                Dim list = Ctl(Of ComboBox)(details, "_listBox")
+                Assert.True(list IsNot Nothing AndAlso list.Visible AndAlso list.Items.Count > 0)
+            End Sub)
+    End Sub
+
     ''' <summary>Runs the action, hands the first new form of type T to answer, and confirms each message box with OK or Yes (its text noted).</summary>
     Private Shared Function Accepting(Of T As Form)(action As Action, answer As Action(Of T)) As List(Of String)
         Dim texts As New List(Of String)
