@@ -34,7 +34,7 @@ Public Class DatagridViewTextButtonHeaderCell
             ' Before the cell is attached to a grid, only the field changes, with no event and no
             ' repaint.
             If Not Me.DataGridView Is Nothing Then
-                Me.RaiseButtonCheckedChanged()
+                Me.OnButtonCheckedChanged(New DataGridViewButtonHeaderCellEventArgs(Value))
                 Me.DataGridView.InvalidateCell(Me)
             End If
         End Set

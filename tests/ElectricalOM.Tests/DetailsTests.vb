@@ -396,6 +396,17 @@ Public Class DetailsTests
             End Sub)
     End Sub
 
+    ''' <summary>Checked set in code on a text button header cell of a grid stays as it was set.</summary>
+    <Fact>
+    Public Sub TextButtonHeaderCellKeepsTheCheckedStateSetInCode()
+        Using grid As New DataGridView
+            Dim cell As New DatagridViewTextButtonHeaderCell
+            grid.Columns.Add(New DataGridViewTextBoxColumn With {.HeaderCell = cell})
+            cell.Checked = True
+            Assert.True(cell.Checked)
+        End Using
+    End Sub
+
     ''' <summary>Runs the action, hands the first new form of type T to answer, and confirms each message box with OK or Yes (its text noted).</summary>
     Private Shared Function Accepting(Of T As Form)(action As Action, answer As Action(Of T)) As List(Of String)
         Dim texts As New List(Of String)
