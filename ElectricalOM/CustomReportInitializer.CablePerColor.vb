@@ -27,7 +27,7 @@ Partial Module CustomReportInitializer
                 'Βρες σώμα καλωδίου 1ης φάσης 
                 Dim tt = element.type
                 Dim FormuledipyhoForStarDeltaMotors As Boolean = False
-                If element.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Motor Then
+                If element.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Motor AndAlso element.TypeElement IsNot Nothing Then
                     If tt = 3 And element.TypeElement.ThreePhaseSetting = Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.OnePhaseInput Then tt = 2
                     ' Flags a star-delta motor in position 0. Its multi-core length is then
                     ' doubled below.
@@ -44,7 +44,8 @@ Partial Module CustomReportInitializer
 
                 If element.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.Panel Then
                     ' For panels the three-phase setting is Unknown and PhaseType is passed. For
-                    ' other circuits the setting comes from TypeElement and 0 is passed instead.
+                    ' other circuits the setting comes from TypeElement (Unknown without one) and 0
+                    ' is passed instead.
                     ' CInt throws if the text before the first "/" of install_method_code is not
                     ' numeric.
                     Numbers = Electrical2OMeditionFunctions.getNumberOfCablesForConduit(element.useParallelCables, element.ParallelCables, element.UseChangedNeutral, 1, element.CPC_Installation, element.type, element.cable_core, element.CableActualCode, Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Unknown, element.Name, CInt(element.install_method_code.Split("/")(0)), FormuledipyhoForStarDeltaMotors, CType(element, db).PhaseType, cpcDefault, element.EC, 1, CBool(Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("vfd_cable") OrElse Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("mining_cable_4c")), If(element._ductsConfig <> 0, element._ducts, 0))
@@ -52,7 +53,7 @@ Partial Module CustomReportInitializer
                         parallelNeutrals = element.ParallelNeutral
                     End If
                 Else
-                    Numbers = Electrical2OMeditionFunctions.getNumberOfCablesForConduit(element.useParallelCables, element.ParallelCables, element.UseChangedNeutral, 1, element.CPC_Installation, element.type, element.cable_core, element.CableActualCode, element.TypeElement.ThreePhaseSetting, element.Name, CInt(element.install_method_code.Split("/")(0)), FormuledipyhoForStarDeltaMotors, 0, cpcDefault, element.EC, 1, CBool(Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("vfd_cable") OrElse Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("mining_cable_4c")), If(element._ductsConfig <> 0, element._ducts, 0))
+                    Numbers = Electrical2OMeditionFunctions.getNumberOfCablesForConduit(element.useParallelCables, element.ParallelCables, element.UseChangedNeutral, 1, element.CPC_Installation, element.type, element.cable_core, element.CableActualCode, If(element.TypeElement Is Nothing, Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Unknown, element.TypeElement.ThreePhaseSetting), element.Name, CInt(element.install_method_code.Split("/")(0)), FormuledipyhoForStarDeltaMotors, 0, cpcDefault, element.EC, 1, CBool(Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("vfd_cable") OrElse Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("mining_cable_4c")), If(element._ductsConfig <> 0, element._ducts, 0))
                     If element.UseChangedNeutral Then
                         parallelNeutrals = element.ParallelNeutral
                     End If

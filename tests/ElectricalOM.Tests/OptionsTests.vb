@@ -147,6 +147,30 @@ Public Class OptionsTests
             End Sub)
     End Sub
 
+    ' The bill of quantities with single-core cables listed per phase: a circuit whose kind names no
+    ' circuit type is still counted.
+    <Fact>
+    Public Sub BillOfQuantitiesPerPhaseTakesACircuitWithoutCircuitType()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                net.SinglePhase._kind = "no such type"
+                Assert.Null(net.SinglePhase.TypeElement)
+                Dim registry = Functions.ValitadeRegistry()
+                Dim before = registry.GetValue("CheckBoxBoQSingleCorePerPhase")
+                registry.SetValue("CheckBoxBoQSingleCorePerPhase", "True")
+                Try
+                    Dim initializer = ProgramType("CustomReportInitializer")
+                    Invoke(initializer, "getBillOfQuantitiesDataSet", net.Project, False)
+                    Assert.NotEmpty(CType(Member(initializer, "CableLengths"), Hashtable).Keys)
+                Finally
+                    If before Is Nothing Then registry.DeleteValue("CheckBoxBoQSingleCorePerPhase", False) Else registry.SetValue("CheckBoxBoQSingleCorePerPhase", before)
+                End Try
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled")), String.Join(vbLf, texts))
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub MaterialCostOfAProjectWithoutCircuitsSaysSo()
         Ui.Run(
