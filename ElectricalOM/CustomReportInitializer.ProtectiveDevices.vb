@@ -238,9 +238,9 @@ Partial Module CustomReportInitializer
             ' For example, Cost 12.5 with Quantity 4 gives 50.
             NewRow.TotalPrice = HashTable(Descr)("Cost") * HashTable(Descr)("Quantity")
             customData.Item.Rows.Add(NewRow)
-            ' Every row's total is added to both running totals.
+            ' Every row's total is added to the overall and the protective-device totals.
             TotalCost += NewRow.TotalPrice
-            TotalConduitTrunkingCost += NewRow.TotalPrice
+            TotalPDCost += NewRow.TotalPrice
         Next
     End Sub
 
