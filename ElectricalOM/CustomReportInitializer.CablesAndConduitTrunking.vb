@@ -36,7 +36,7 @@ Partial Module CustomReportInitializer
 
                 Dim cableType = element.type
 
-                If element.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.StandardFinalCircuit Then
+                If element.TreeNodeType = ElectricalOMCommon.Tree.TreeNode.EnumTreeNodeType.StandardFinalCircuit AndAlso element.TypeElement IsNot Nothing Then
 
                     If cableType = 3 And element.TypeElement.ThreePhaseSetting = ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.ThreeSinglePhaseCircuits Then
                         cableType = 2
@@ -75,7 +75,7 @@ Partial Module CustomReportInitializer
                     End If
                 Else
                     tesaCableCpcNumber = ElectricalOMCommon.Electrical2OMeditionFunctions.getNumberOfCablesForConduit(element.useParallelCables, element.ParallelCables, element.UseChangedNeutral, 1, element.CPC_Installation, element.type, element.cable_core,
-                                                                    element.CableActualCode, element.TypeElement.ThreePhaseSetting,
+                                                                    element.CableActualCode, If(element.TypeElement Is Nothing, ElectricalOMCommon.Data.FinalCircuits.FinalCircuitType.EnumThreePhaseSettings.Unknown, element.TypeElement.ThreePhaseSetting),
                                                                     element.name, element.install_method_code.Split("/")(0), MotorDeltaPosition0, 0, Cpc_PensOnRunCable, element.EC, 1,
                                                                     ElectricalOMCommon.Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("vfd_cable") OrElse ElectricalOMCommon.Electrical2OMeditionFunctions.cables(element.cable).ContainsKey("mining_cable_4c"),
                                                                     If(element._ductsConfig <> 0, element._ducts, 0))

@@ -147,10 +147,10 @@ Public Class OptionsTests
             End Sub)
     End Sub
 
-    ' The bill of quantities with single-core cables listed per phase: a circuit whose kind names no
-    ' circuit type is still counted.
+    ' The bill of quantities, with single-core cables listed per phase or not: a circuit whose kind
+    ' names no circuit type is still counted.
     <Fact>
-    Public Sub BillOfQuantitiesPerPhaseTakesACircuitWithoutCircuitType()
+    Public Sub BillOfQuantitiesTakesACircuitWithoutCircuitType()
         Ui.Run(
             Sub()
                 Dim texts As New List(Of String)
@@ -159,11 +159,13 @@ Public Class OptionsTests
                 Assert.Null(net.SinglePhase.TypeElement)
                 Dim registry = Functions.ValitadeRegistry()
                 Dim before = registry.GetValue("CheckBoxBoQSingleCorePerPhase")
-                registry.SetValue("CheckBoxBoQSingleCorePerPhase", "True")
                 Try
                     Dim initializer = ProgramType("CustomReportInitializer")
-                    Invoke(initializer, "getBillOfQuantitiesDataSet", net.Project, False)
-                    Assert.NotEmpty(CType(Member(initializer, "CableLengths"), Hashtable).Keys)
+                    For Each perPhase In {"False", "True"}
+                        registry.SetValue("CheckBoxBoQSingleCorePerPhase", perPhase)
+                        Invoke(initializer, "getBillOfQuantitiesDataSet", net.Project, False)
+                        Assert.NotEmpty(CType(Member(initializer, "CableLengths"), Hashtable).Keys)
+                    Next
                 Finally
                     If before Is Nothing Then registry.DeleteValue("CheckBoxBoQSingleCorePerPhase", False) Else registry.SetValue("CheckBoxBoQSingleCorePerPhase", before)
                 End Try
