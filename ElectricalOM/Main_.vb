@@ -51,8 +51,8 @@ Partial Public Class main
         If sender Is ΕπικόλησηΜεΑντικατάστασηToolStripMenuItem OrElse DragDropCheckFucntions() Then
 
             ' The dragged and target nodes must belong to the same TreeView, or the replace is
-            ' refused.
-            If _MainForm.e_dropnode.TreeView IsNot _MainForm.e_targetnode.TreeView Then
+            ' refused. With no target node the exit further down applies.
+            If _MainForm.e_targetnode IsNot Nothing AndAlso _MainForm.e_dropnode.TreeView IsNot _MainForm.e_targetnode.TreeView Then
                 MessageBox.Show("This action cannot be allowed", "Message", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(&H40000, System.Windows.Forms.MessageBoxOptions))
                 Exit Sub
             End If

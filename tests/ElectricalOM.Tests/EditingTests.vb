@@ -182,6 +182,23 @@ Public Class EditingTests
             End Sub)
     End Sub
 
+    ''' <summary>Replace and delete, as paste-replace calls it, with no target node: nothing happens and no error comes out.</summary>
+    <Fact>
+    Public Sub ReplaceAndDeleteWithNoTargetLeavesTheBoard()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = Calculated(texts)
+                Dim project = net.Project
+                Dim window = project.MdiParent
+                SetMember(window, "e_dropnode", net.SinglePhase)
+                SetMember(window, "e_targetnode", Nothing)
+                texts.AddRange(Answering(Of Form)(Sub() Invoke(project, "AndDeleteToolStripMenuItem_Click", Member(project, "ΕπικόλησηΜεΑντικατάστασηToolStripMenuItem"), EventArgs.Empty), Nothing))
+                Assert.True(texts.Count = 0, String.Join(vbLf, texts))
+                Assert.Same(net.SinglePhase, net.SinglePhase.Parent.Nodes(1))
+            End Sub)
+    End Sub
+
     ''' <summary>Switchboard to distribution board: a junction box under the supply, confirmed, becomes a distribution board.</summary>
     <Fact>
     Public Sub JunctionBoxConvertsToADistributionBoardWhenConfirmed()
