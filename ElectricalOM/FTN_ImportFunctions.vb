@@ -213,10 +213,9 @@ Module FTN_ImportFunctions
         Dim deviceId As String = ""
         Dim boardTest As FTNimportClasses.TestItem
         If db.Parent IsNot Nothing Then
-            ' The node's position under its parent is used as the index into the parent's tests
-            ' list. This requires BuildBoardNode to add exactly one node per test, in test order,
-            ' so node i corresponds to test i.
-            boardTest = DirectCast(db.Parent.Tag, FTNimportClasses.FormData).tests(db.Parent.Nodes.IndexOf(db))
+            ' The board's feed is the parent board's test whose id is this board's supplyCableId.
+            ' A child appended without a matching Sub Mains test has none.
+            boardTest = DirectCast(db.Parent.Tag, FTNimportClasses.FormData).tests?.FirstOrDefault(Function(t) Not String.IsNullOrWhiteSpace(t.id) AndAlso String.Equals(board.supplyCableId, t.id, StringComparison.OrdinalIgnoreCase))
             deviceId = GetDeviceIdFromBoard(boardTest, deviceCache) ' Resolve EOM device ID from board + test, with caching
         End If
         Dim dbElement As New XElement(XName.Get("DB"),
@@ -270,15 +269,9 @@ Module FTN_ImportFunctions
 
         For Each child As TreeNode In db.Nodes
 
-            ' The same position rule applies here. Child i of this board node is read against
-            ' board.tests(i), so circuit nodes and inlined Sub Mains boards must stay in test
-            ' order with one node each.
-            Dim test As FTNimportClasses.TestItem = board.tests(db.Nodes.IndexOf(child))
-            ' Tree nodes whose matching test has no id are skipped. This skips them whether they
-            ' are circuits or boards.
-            If test Is Nothing OrElse String.IsNullOrWhiteSpace(test.id) Then Continue For
-            Dim phaseFC As Integer = GetPhaseFromTestItem(test)
-            Dim deviceIdFC As String = GetDeviceIdFromTest(test, deviceCache) ' Resolve EOM device ID from circuit test item, with caching
+            ' A circuit node carries its own test in its Tag. A board node finds its feeding test
+            ' itself, by its supplyCableId.
+            Dim test As FTNimportClasses.TestItem = TryCast(child.Tag, FTNimportClasses.TestItem)
 
             ' A board node recurses with dbElement as its parent, so sub-main boards nest inside
             ' the DB element that feeds them.
@@ -286,6 +279,10 @@ Module FTN_ImportFunctions
                 ' Recurse into child board node
                 AddJsonBoardNodeToXml(child, dbElement, deviceCache)
             Else
+                ' Circuit nodes whose test has no id are skipped.
+                If String.IsNullOrWhiteSpace(test.id) Then Continue For
+                Dim phaseFC As Integer = GetPhaseFromTestItem(test)
+                Dim deviceIdFC As String = GetDeviceIdFromTest(test, deviceCache) ' Resolve EOM device ID from circuit test item, with caching
                 Dim fcElement As New XElement(XName.Get("FC"),
                                               New XAttribute(XName.Get("ID"), test.id),
                                               New XAttribute(XName.Get("InstallationPoints"), test.noOfPointsServed),

@@ -216,4 +216,20 @@ Public Class ImportJobTests
             End Sub)
     End Sub
 
+    ''' <summary>A Fast Test JSON export whose Sub Mains test feeds two boards, a circuit after it: both boards and the circuit reach the MobileEOM XML.</summary>
+    <Fact>
+    Public Sub FastTestJsonSubMainsFeedingTwoBoardsConverts()
+        Dim form = Function(fd As Object) New With {.formData = Newtonsoft.Json.JsonConvert.SerializeObject(fd)}
+        Dim file = NewFile(".json")
+        IO.File.WriteAllText(file, Newtonsoft.Json.JsonConvert.SerializeObject({New With {.forms = {
+            form(New With {.id = "B1", .distributionDesignation = "DB1", .tests = {New With {.id = "S1", .circuitNo = "1", .circuitDesignation = "Sub Mains(1)"}, New With {.id = "C1", .circuitNo = "2", .circuitDesignation = "Lights", .noOfPointsServed = "6", .liveMm = "1.5", .cpcMm = "1.0"}}}),
+            form(New With {.id = "B2", .distributionDesignation = "DB2", .parentBoardId = "B1", .supplyCableId = "S1"}),
+            form(New With {.id = "B3", .distributionDesignation = "DB3", .parentBoardId = "B1", .supplyCableId = "S1"})}}}))
+        Dim ftn = ProgramType("FTN_ImportFunctions")
+        Dim tree = CType(Invoke(ftn, "getTreeFT", file), List(Of TreeNode))
+        Dim db1 = CType(Invoke(ftn, "ConvertJsonToMobileEOMXml", tree(0)), XDocument).Root.Element("Origin").Element("DB")
+        Assert.Equal({"DB2", "DB3"}, db1.Elements("DB").Select(Function(d) d.@Prefix))
+        Assert.Equal({"C1"}, db1.Elements("FC").Select(Function(f) f.@ID))
+    End Sub
+
 End Class
