@@ -50,10 +50,10 @@ Partial Module PDimportFunctions
 
                         If ok Then
                             eltLists(kp).Add(elt)
+                            ' The first key that takes the circuit ends the search, so a circuit
+                            ' is added to at most one list.
+                            Exit For
                         End If
-                        ' Only the first key whose category matches is tried, so a circuit is
-                        ' added to at most one list.
-                        Exit For
 
                     End If
 
