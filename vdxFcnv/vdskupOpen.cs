@@ -458,9 +458,8 @@ namespace vdxFcnv
 						continue;
 					vdColor layerColor = GetLayerColor(layer);
 					vdLayer lay = doc.Layers.Standard;
-					// GetLayerName already turned "Layer0" into "0", so this compare is false and
-					// a layer named "0" is passed to new vdLayer.
-					if (String.Compare(layerName, "Layer0", true) != 0)
+					// GetLayerName already turned "Layer0" into "0", so the compare is with "0".
+					if (String.Compare(layerName, "0", true) != 0)
 					{
 						lay = new vdLayer(doc, layerName, layerColor);
 					}
