@@ -354,8 +354,14 @@ Public Class ViewportCommands
             CType(r, vdShape).Origin = New gPoint(cen.x, cen.y, 0)
             If shape = 0 Then
                 ' A rectangle is stored as a box centred on the origin. Bounds of 10 × 4 give
-                ' corners (±5, ±2).
+                ' corners (±5, ±2). A drawn rectangle gives its own sides and turns the viewport
+                ' by its rotation.
                 Dim hw As Double = bounds.Width / 2.0 : Dim hh As Double = bounds.Height / 2.0
+                If TypeOf outline Is vdRect Then
+                    Dim rc = CType(outline, vdRect)
+                    hw = Math.Abs(rc.Width) / 2.0 : hh = Math.Abs(rc.Height) / 2.0
+                    r.Rotation = rc.Rotation
+                End If
                 r.VerticesText = PlanViewport.VerticesToText(New gPoint() {
                     New gPoint(-hw, -hh), New gPoint(hw, -hh), New gPoint(hw, hh), New gPoint(-hw, hh)})
             Else

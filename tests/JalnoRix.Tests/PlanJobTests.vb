@@ -420,4 +420,19 @@ Partial Public Class PlanTests
                 End Using
             End Sub)
     End Sub
+
+    ' A viewport drawn as a 10 x 4 rectangle turned by 30 degrees has the drawn corners, not those of
+    ' the larger upright box around it.
+    <Fact>
+    Public Sub ViewportFromATurnedRectangleHasItsCorners()
+        Dim doc = New MiviTro.Professional.Components.vdDocumentComponent().Document
+        Dim rect As New vdRect(doc, New gPoint(0, 0), 10, 4, Math.PI / 6)
+        Dim fromOutline = GetType(ViewportCommands).GetMethod("_fromOutline", BindingFlags.Static Or BindingFlags.NonPublic)
+        Dim outline = CType(fromOutline.Invoke(Nothing, {doc, rect, 0}), PlanViewport).OutlinePoints()
+        Dim corners As New gPoints From {New gPoint(0, 0), New gPoint(10, 0), New gPoint(10, 4), New gPoint(0, 4)}
+        rect.ECSMatrix.Transform(corners)
+        For Each c As gPoint In corners
+            Assert.True(outline.Any(Function(o) o.Distance2D(c) < 0.000001), c.ToString())
+        Next
+    End Sub
 End Class
