@@ -163,12 +163,12 @@ Public Class XrefSettings
 
 			If xrefInsert.visibility = vdFigure.VisibilityEnum.Visible Then
 				xrefInsert.visibility = vdFigure.VisibilityEnum.invisible
-				xrefInsert.Block.IsXrefUnloaded = False
-				xrefInsert.Block.XrefReLoad()
+				xrefInsert.Block.IsXrefUnloaded = True
 				Me.DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "Hide"
 			Else
 				xrefInsert.visibility = vdFigure.VisibilityEnum.Visible
-				xrefInsert.Block.IsXrefUnloaded = True
+				xrefInsert.Block.IsXrefUnloaded = False
+				xrefInsert.Block.XrefReLoad()
 				Me.DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "Show"
 			End If
 

@@ -435,4 +435,49 @@ Partial Public Class PlanTests
             Assert.True(outline.Any(Function(o) o.Distance2D(c) < 0.000001), c.ToString())
         Next
     End Sub
+
+    ' An xref hidden in the xref settings and shown again is loaded: saved and opened again, it
+    ' keeps its content.
+    <Fact>
+    Public Sub XrefShownAgainInTheSettingsKeepsItsContent()
+        Ui.Run(
+            Sub()
+                Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".dxf")
+                Dim saved = Path.ChangeExtension(file, ".vdml")
+                ' A dialog disposed by an earlier test may still throw on the UI thread; that must not
+                ' close this test's windows.
+                Dim earlier As Threading.ThreadExceptionEventHandler = Sub(s, e) Return
+                AddHandler Application.ThreadException, earlier
+                Try
+                    Dim drawing As New MiviTro.Professional.Components.vdDocumentComponent
+                    drawing.Document.Model.Entities.AddItem(New vdLine(drawing.Document, New gPoint(0, 0), New gPoint(250, 0)))
+                    Assert.True(New talveRia.vdDXFSAVE().SaveDXF(drawing.Document, file))
+                    Using host As New Form With {.Width = 1100, .Height = 750}
+                        Dim p = NewPlan(host)
+                        ' The xref as the plan inserts it, named as the xref settings list it.
+                        Assert.True(p.ActiveDoc.CommandAction.CmdXref("A", file, New gPoint(), New Double() {1, 1, 1}, 0.0, 1))
+                        Dim xref = CType(p.ActiveDoc.Model.Entities(0), vdInsert)
+                        xref.Block.Name = "DXF_BLOCK_1"
+                        ' The settings as the plan's button opens them; the show/hide column (6) of the
+                        ' xref's row, clicked to hide it and again to show it.
+                        Using f As New XrefSettings With {.ActiveDoc = p.ActiveDoc, ._Plan = p}
+                            GetType(Form).GetMethod("OnLoad", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {EventArgs.Empty})
+                            Dim click = GetType(XrefSettings).GetMethod("DataGridView1_CellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+                            click.Invoke(f, {Nothing, New DataGridViewCellEventArgs(6, 0)})
+                            click.Invoke(f, {Nothing, New DataGridViewCellEventArgs(6, 0)})
+                        End Using
+                        Assert.Equal(vdFigure.VisibilityEnum.Visible, xref.visibility)
+                        Assert.True(p.ActiveDoc.SaveAs(saved))
+                        Dim back As New MiviTro.Professional.Components.vdDocumentComponent
+                        Assert.True(back.Document.Open(saved))
+                        Dim shown = back.Document.Model.Entities.OfType(Of vdInsert)().Single(Function(i) i.Block.Name.StartsWith("DXF_BLOCK_"))
+                        Assert.Equal(250.0, shown.BoundingBox.Width, 3)
+                    End Using
+                Finally
+                    IO.File.Delete(file)
+                    IO.File.Delete(saved)
+                    RemoveHandler Application.ThreadException, earlier
+                End Try
+            End Sub)
+    End Sub
 End Class
