@@ -90,9 +90,10 @@ Public Class PageRenameForm
         vdDocComponent.Document.Open(Library._frame_box)
 
         Dim b As vdBlock = vdDocComponent.Document.Blocks.FindName("_frame_box")
-        ' Here _block is the library block itself, not a clone, so the preview's project info is
-        ' set on it.
+        ' As on load, _block keeps the library block and only a clone gets the preview's project
+        ' info.
         _block = b
+        b = CType(b.Clone(b.Document), vdBlock)
         SetProjectInfoToFrameBlock(_main, DrawingCommands.ModuleParentEnum.Schematic, b, "1", "2", "3", Nothing)
         setFrameToPic(b.ToDocument(), PictureBox1)
     End Sub
@@ -137,10 +138,11 @@ Public Class PageRenameForm
             If b IsNot Nothing Then
                 picturebox.Tag = b.Name
                 ' _block is replaced only when the caller had one; otherwise only the picture box
-                ' Tag records the chosen name.
+                ' Tag records the chosen name. The preview's project info then goes on a clone.
                 If _block IsNot Nothing Then
                     _block = b
                     _block.XProperties("system") = False
+                    b = CType(b.Clone(b.Document), vdBlock)
                 End If
 
                 If _main IsNot Nothing Then

@@ -289,6 +289,8 @@ Partial Public Class main
                             If bl IsNot Nothing AndAlso bl.XProperties("Category") IsNot Nothing AndAlso f._CustomPageTypeChanged Then
                                 ToolStripComboBoxPaperSize.SelectedItem = bl.XProperties("Category")
                             End If
+                            ' A new frame takes the page's project info, as a page change gives it.
+                            If bl IsNot Nothing Then SetProjectInfoToFrame()
                             _schematics_control._ptr_root.SkipZoomAfterLayerSelected = False
                         Else
                             If lang = "_en" Then

@@ -43,6 +43,36 @@ Public Class SchematicTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The rename dialog's default frame: its preview's project info stays off the frame kept for the
+    ''' page, and once confirmed the page's frame reads the project's own info.
+    ''' </summary>
+    <Fact>
+    Public Sub DefaultFrameFromTheRenameDialogTakesThePagesProjectInfo()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim project = net.Project
+                Dim root = project._schematics_control._ptr_root
+                project.ToolStripButtonShowFrame.PerformClick()
+                Dim page = CType(project.LayersComboBox.SelectedItem, PelmeRa.LayersItem)
+                Dim projectName = Function(b As MiviTro.Professional.vdPrimaries.vdBlock) b.Entities.OfType(Of MiviTro.Professional.vdFigures.vdMText)().Single(Function(t) CStr(t.XProperties.FindName("Name").PropValue) = "PROJECT_NAME").TextString
+                Dim kept As String = Nothing
+                texts.AddRange(Answering(Of Global.ElectricalOM.PageRenameForm)(
+                    Sub() Invoke(project, "ToolStripButtonRenamePage_Click", Member(project, "ToolStripButtonRenamePage"), EventArgs.Empty),
+                    Sub(f)
+                        CType(Member(f, "Button1"), Button).PerformClick()
+                        kept = projectName(CType(Member(f, "_block"), MiviTro.Professional.vdPrimaries.vdBlock))
+                        CType(Member(f, "OK_Button"), Button).PerformClick()
+                    End Sub))
+                Assert.False(texts.Any(Function(t) t.StartsWith("Unhandled") OrElse t.StartsWith("EXC")), String.Join(vbLf, texts))
+                Assert.Equal("PROJECT_NAME", kept)
+                Dim frame = root._layers_frames_dictionary(CType(page.Tag, MiviTro.Professional.vdPrimaries.vdLayer))._frame_figure.Block
+                Assert.Equal(project.ProjectData.ProjectInfo.ProjectDescription, projectName(frame))
+            End Sub)
+    End Sub
+
     ''' <summary>Colouring by equipment tag from its menu item: the circuit's figure takes its tag colour; Normal clears it.</summary>
     <Fact>
     Public Sub ColouringItemsSwitchTheSchematicsColouring()
