@@ -91,7 +91,7 @@ Partial Friend Class ProtectiveDeviceSelectorControl
 
     End Sub
 
-    Public Sub Init(main As main, phase As Integer, IsDC As Boolean, voltage As Double, polesRcdType As String, device As ElectricalOMCommon.DeviceIn, settings As List(Of ElectricalOMCommon.DeviceIn.DeviceSettingContainer), selectiontype As ElectricalOMCommon.pdselector2.EnumSelectionType, dc As Double, parallelProtection As Double, parallelProtectionDerating As Double, RCBO_Type As String, Optional RCD_Adj_In As Double = (1), Optional RCD_Adj_IDn As Double = (1), Optional RCD_Adj_Sec As Double = (1), Optional hv As Boolean = False, Optional CurrentLimiting As Boolean = False)
+    Public Sub Init(main As main, phase As Integer, IsDC As Boolean, voltage As Double, polesRcdType As String, device As ElectricalOMCommon.DeviceIn, settings As List(Of ElectricalOMCommon.DeviceIn.DeviceSettingContainer), selectiontype As ElectricalOMCommon.pdselector2.EnumSelectionType, dc As Double, parallelProtection As Double, parallelProtectionDerating As Double, RCBO_Type As String, Optional RCD_Adj_In As Double = (1), Optional RCD_Adj_IDn As Double = (10), Optional RCD_Adj_Sec As Double = (1), Optional hv As Boolean = False, Optional CurrentLimiting As Boolean = False)
         setLang()
         Me._new_main = main
         Me._DeviceIn = device

@@ -76,6 +76,22 @@ Public Class CircuitEditorJobTests
             End Sub)
     End Sub
 
+    ''' <summary>The device selector set up for the circuit's RCD without adjustment values takes IΔn at its box's least, 10 mA.</summary>
+    <Fact>
+    Public Sub RcdSelectorWithoutAdjustmentValuesSetsUp()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Using f As New Global.ElectricalOM.CircuitDetailsPDSelection
+                    Dim sel = Member(f, "ProtectiveDeviceSelectorControl1")
+                    Invoke(sel, "Init", net.Project, 1, False, 230.0, "AC", net.SinglePhase.DeviceInRCD, Nothing, pdselector2.EnumSelectionType.RCD, 1.0, 1.0, 1.0, Nothing,
+                           Type.Missing, Type.Missing, Type.Missing, Type.Missing, Type.Missing)
+                    Assert.Equal(10D, Ctl(Of NumericUpDown)(sel, "NumericUpDownRCDAdjIDn").Value)
+                End Using
+            End Sub)
+    End Sub
+
     ''' <summary>
     ''' A 4 kW load at pf 0.85 (20.46 A) on the circuit's 6 A device warns of the overload; a 25 A
     ''' breaker chosen in its editor and applied clears the warning.
