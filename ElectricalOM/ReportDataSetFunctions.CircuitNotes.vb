@@ -9,7 +9,8 @@ Partial Module ReportDataSetFunctions
     ''' </summary>
     Friend Function GetCircuitNotesReportDataSet(main As main, db As db) As DataSet
 
-        ' Used only in the Uo label text. 230 stands when no board is given.
+        ' Used in the Uo label text and, for a transformer, in the board's description. 230 stands
+        ' when no board is given.
         Dim volts_earth As Double = 230
         If Not db Is Nothing Then
             volts_earth = db.VoltsEarth

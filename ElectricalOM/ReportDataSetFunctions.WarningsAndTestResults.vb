@@ -88,8 +88,6 @@ Partial Module ReportDataSetFunctions
         If db Is Nothing Then Return data_set
 
 
-        ' Read before the transformer block changes volts_earth. The board description therefore
-        ' shows db.VoltsEarth.
         Dim volts_earth_text As Double = db.VoltsEarth
         '''''''''''TRANSFORMER 
         Dim isTranformer As Boolean = False
@@ -137,7 +135,7 @@ Partial Module ReportDataSetFunctions
         row_db.description = db.Description
 
         If isTranformer Then
-            row_db.description &= vbNewLine & "Uo: " & volts_earth_text & "V"
+            row_db.description &= vbNewLine & "Uo: " & volts_earth & "V"
         End If
 
         row_db.cable = db.CableSymbolization(False) & vbNewLine & db.CableShortDiscription

@@ -199,4 +199,26 @@ Public Class ReportJobTests
             End Sub)
     End Sub
 
+    ''' <summary>Warnings report of a transformer on a board: the transformer's row gives its own Uo, not that of the board feeding it.</summary>
+    <Fact>
+    Public Sub WarningsShowTheTransformersUo()
+        Ui.Run(
+            Sub()
+                Dim texts As New List(Of String)
+                Dim net = BuildNetwork(texts)
+                Dim board = CType(net.SinglePhase.Parent, db)
+                net.Project.TreeView1.SelectedNode = board
+                Click(net.Project, "SB3PhNToolStripMenuItem_Click", "TRANSOFRMER_3PhNToolStripMenuItem6", texts)
+                Dim tx = board.Nodes.Cast(Of Object)().OfType(Of db)().Single(Function(d) d.IsTransformerAC)
+                tx.TransformerVoltsPhase = 110
+                ' A circuit switched off is a warning, so the report is made.
+                net.Project.TreeView1.SelectedNode = tx
+                Click(net.Project, "ΤριφασικούΣτοιχείουToolStripMenuItem_Click", "ThreePhElementToolStripMenuItem", texts)
+                CType(tx.Nodes(0), element).IsActiveSaved = False
+                texts.AddRange(Answering(Of Form)(Sub() net.Project.updatecalcs(False), Nothing))
+                Dim data = CType(Invoke(ProgramType("ReportDataSetFunctions"), "GetWarningsReportDataSet", net.Project, tx), DataSet)
+                Assert.EndsWith("Uo: 110V", CStr(data.Tables("DB").Rows(0)("description")))
+            End Sub)
+    End Sub
+
 End Class
