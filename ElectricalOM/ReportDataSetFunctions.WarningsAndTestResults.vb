@@ -88,7 +88,6 @@ Partial Module ReportDataSetFunctions
         If db Is Nothing Then Return data_set
 
 
-        Dim volts_earth_text As Double = db.VoltsEarth
         '''''''''''TRANSFORMER 
         Dim isTranformer As Boolean = False
         If db.IsTransformer Then
